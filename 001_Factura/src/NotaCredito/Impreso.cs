@@ -1,0 +1,19 @@
+namespace NotaCredito
+{
+    /// <summary>
+    /// Reference to a printed document, identified by establishment, expedition point, number and
+    /// stamp.
+    /// </summary>
+    public class Impreso
+    {
+        public int? establecimientoCodigo { get; set; }
+        public int? numeroDocumento { get; set; }
+        public int? puntoExpedicionCodigo { get; set; }
+        public int? timbradoDocumentoReferenciado { get; set; }
+        public int? tipoDocumentoAsociado { get; set; }
+        /// <summary>
+        /// The emission date is free text, unlike the DateTime fields used elsewhere.
+        /// </summary>
+        public string fechaEmision { get; set; }
+    }
+}

@@ -1,0 +1,78 @@
+using System;
+using System.Net.Http;
+using Newtonsoft.Json;
+using System.Threading.Tasks;
+
+namespace FacturaElectronica
+{
+    public class FacturaQrClient
+    {
+        public async Task<string> Peticion( string codventa)
+        {
+            // A new HttpClient is created and disposed on every call.
+            using (HttpClient httpClient = new HttpClient())
+            {
+                // Any exception, including network and JSON failures, ends up as a returned
+                // message string instead of propagating.
+                try
+                {
+                    // Construir la URL de tu API con el parámetro
+                    string apiUrl = "http://203.0.113.10:3503/api/Consultas/Factura";
+                    // The code is appended to the query string unencoded, so characters like & or
+                    // # in codventa change the request.
+                    string parametro = codventa;
+
+                    // Añadir el parámetro a la URL
+                    string urlConParametro = apiUrl + "?codigo=" + parametro;
+                    // Realizar la solicitud GET a la API
+                    HttpResponseMessage response = await httpClient.GetAsync(urlConParametro);
+
+                    // Any non-success status produces a message string rather than an exception,
+                    // so callers get the same string type on failure as on success and must tell
+                    // the QR text apart from the error text themselves.
+                    if (response.IsSuccessStatusCode)
+                    {
+                        // Leer y manejar la respuesta
+                        string apiResponse = await response.Content.ReadAsStringAsync();
+                        // Only Qr is read; the other properties exist so the JSON response maps
+                        // onto this type, and fields absent from the response stay null.
+                        Estructura estructura = JsonConvert.DeserializeObject<Estructura>(apiResponse);
+                        return estructura.Qr;
+                    }
+                    else
+                    {
+                        // Manejar errores en la respuesta
+                        return ("La solicitud a la API falló. Código de estado: " + response.StatusCode);
+                    }
+                }
+                catch (Exception ex)
+                {
+                    // Manejar otras excepciones
+                    return("Error al consumir la API: " + ex.Message);
+                }
+            }
+        }
+
+    }
+    class Estructura
+    {
+        public string NumeroComprobante { get; set; }
+        public string CodigoControl { get; set; }
+
+        public string NumeroTimbrado { get; set; }
+
+        public string Estado { get; set; }
+        public string EstadoResultado { get; set; }
+        public string DescripcionResultado { get; set; }
+        public string NumeroLote { get; set; }
+        public string RespuestaProcesoLote { get; set; }
+        public string TipoComprobante { get; set; }
+        public string XmlContent { get; set; }
+        public string NumeroRuc { get; set; }
+        public string SendPost { get; set; }
+        public string Fecha { get; set; }
+       public string PdfBase64 { get; set; }
+        public string MontoTotal { get; set; }
+        public string Qr { get; set; }
+    }
+}

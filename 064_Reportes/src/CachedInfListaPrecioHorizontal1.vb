@@ -1,0 +1,58 @@
+Option Strict Off
+Option Explicit On
+
+Imports System.Drawing
+Imports CrystalDecisions.CrystalReports.Engine
+Imports CrystalDecisions.Shared
+Imports CrystalDecisions.ReportSource
+
+Namespace Reportes
+    ''' <summary>
+    ''' Cache companion for InfListaPrecioHorizontal1. Its settings are fixed, since every setter
+    ''' drops its value.
+    ''' </summary>
+    <ToolboxBitmapAttribute(GetType(CrystalDecisions.Shared.ExportOptions), "report.bmp")> _
+    Public Class CachedInfListaPrecioHorizontal1
+        Inherits System.ComponentModel.Component
+        Implements ICachedReport
+        ''' <summary>
+        ''' No custom cache key; Nothing is returned for every request.
+        ''' </summary>
+        Public Overridable Function GetCustomizedCacheKey(ByVal request As RequestContext) As String Implements ICachedReport.GetCustomizedCacheKey
+            Dim key As String = Nothing
+            Return key
+        End Function
+        Public Overridable Property IsCacheable() As Boolean Implements ICachedReport.IsCacheable
+            Get
+                Return True
+            End Get
+            Set(ByVal Value As Boolean)
+            End Set
+        End Property
+        ''' <summary>
+        ''' Fixed at False, so database logon info is not shared.
+        ''' </summary>
+        Public Overridable Property ShareDBLogonInfo() As Boolean Implements ICachedReport.ShareDBLogonInfo
+            Get
+                Return False
+            End Get
+            Set(ByVal Value As Boolean)
+            End Set
+        End Property
+        ''' <summary>
+        ''' A new report on each call, given this component's Site.
+        ''' </summary>
+        Public Overridable Function CreateReport() As ReportDocument Implements ICachedReport.CreateReport
+            Dim rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = New InfListaPrecioHorizontal1
+            rpt.Site = Me.Site
+            Return rpt
+        End Function
+        Public Overridable Property CacheTimeOut() As TimeSpan Implements ICachedReport.CacheTimeOut
+            Get
+                Return CachedReportConstants.DEFAULT_TIMEOUT
+            End Get
+            Set(ByVal Value As TimeSpan)
+            End Set
+        End Property
+    End Class
+End Namespace

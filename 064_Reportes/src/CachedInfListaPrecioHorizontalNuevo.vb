@@ -1,0 +1,60 @@
+Option Strict Off
+Option Explicit On
+
+Imports System.Drawing
+Imports CrystalDecisions.CrystalReports.Engine
+Imports CrystalDecisions.Shared
+Imports CrystalDecisions.ReportSource
+
+Namespace Reportes
+	''' <summary>
+	''' Cache companion for InfListaPrecioHorizontalNuevo. The getters return fixed values and the
+	''' setters ignore input.
+	''' </summary>
+	<ToolboxBitmapAttribute(GetType(CrystalDecisions.Shared.ExportOptions), "report.bmp")> _
+	Public Class CachedInfListaPrecioHorizontalNuevo
+		Inherits System.ComponentModel.Component
+		Implements ICachedReport
+		''' <summary>
+		''' Returns Nothing, so no custom key is supplied.
+		''' </summary>
+		Public Overridable Function GetCustomizedCacheKey(ByVal request As RequestContext) As String Implements ICachedReport.GetCustomizedCacheKey
+			Dim key As String = Nothing
+			Return key
+		End Function
+
+
+		Public Overridable Property IsCacheable() As Boolean Implements ICachedReport.IsCacheable
+			Get
+				Return True
+			End Get
+			Set(ByVal Value As Boolean)
+			End Set
+		End Property
+
+		Public Overridable Property ShareDBLogonInfo() As Boolean Implements ICachedReport.ShareDBLogonInfo
+			Get
+				Return False
+			End Get
+			Set(ByVal Value As Boolean)
+			End Set
+		End Property
+
+		''' <summary>
+		''' Builds a new report per call and passes on this component's Site.
+		''' </summary>
+		Public Overridable Function CreateReport() As ReportDocument Implements ICachedReport.CreateReport
+			Dim rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = New InfListaPrecioHorizontalNuevo
+			rpt.Site = Me.Site
+			Return rpt
+		End Function
+
+		Public Overridable Property CacheTimeOut() As TimeSpan Implements ICachedReport.CacheTimeOut
+			Get
+				Return CachedReportConstants.DEFAULT_TIMEOUT
+			End Get
+			Set(ByVal Value As TimeSpan)
+			End Set
+		End Property
+	End Class
+End Namespace

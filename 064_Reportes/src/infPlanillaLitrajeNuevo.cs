@@ -1,0 +1,73 @@
+namespace Reportes
+{
+    using CrystalDecisions.CrystalReports.Engine;
+    using CrystalDecisions.Shared;
+    using System.ComponentModel;
+
+    /// <summary>
+    /// Typed wrapper for the new-layout fuel-volume sheet; sections are addressed by position 0 to
+    /// 4.
+    /// </summary>
+    public class infPlanillaLitrajeNuevo : ReportClass
+    {
+        public override string ResourceName
+        {
+            get
+            {
+                // Must match the embedded report resource name exactly.
+                return "infPlanillaLitrajeNuevo.rpt";
+            }
+            // Assignments are ignored so the resource name stays fixed.
+            set
+            {
+            }
+        }
+
+        [Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        public Section Section1
+        {
+            get
+            {
+                return base.ReportDefinition.Sections[0];
+            }
+        }
+
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), Browsable(false)]
+        public Section Section2
+        {
+            get
+            {
+                return base.ReportDefinition.Sections[1];
+            }
+        }
+
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), Browsable(false)]
+        public Section Section3
+        {
+            get
+            {
+                return base.ReportDefinition.Sections[2];
+            }
+        }
+
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), Browsable(false)]
+        public Section Section4
+        {
+            get
+            {
+                return base.ReportDefinition.Sections[3];
+            }
+        }
+
+        [Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        public Section Section5
+        {
+            get
+            {
+                // Index 4 is the last of five sections; reordering sections in the report file
+                // breaks these mappings.
+                return base.ReportDefinition.Sections[4];
+            }
+        }
+    }
+}

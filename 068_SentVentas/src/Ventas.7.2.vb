@@ -1,0 +1,289 @@
+Imports System.Data.SqlClient
+Imports BD.ABD
+Imports Funcion.Funciones
+Imports SentRangoComprobanteDetalle
+Imports SentAuditoria
+
+Partial Public Class Ventas
+
+
+    'Variables Globales
+
+
+    Function DsRecorrerCodigoSursalPerteneceEntregado(ByVal codigo_empresa As Int64, ByVal tipoprecio As Integer, ByVal codSucPertenece As String, ByVal entregado As Int16, Optional ByVal con_presupuesto As String = "N") As DataSet
+
+        cnn = New SqlConnection
+        cnn = ser.Abrir
+        da = New SqlDataAdapter
+        sql = ""
+        sql = "SELECT codventa FROM ventas V WHERE V.codempresa = " & codigo_empresa & " AND " &
+            "codsucursal = @codsucursal AND V.ESTADO NOT IN(1,5) AND V.ENTREGADO = " & entregado
+        da = New SqlDataAdapter(sql, cnn)
+        da.SelectCommand.Parameters.AddWithValue("@codsucursal", codSucPertenece)
+        ds = New DataSet
+        da.Fill(ds)
+        ser.Cerrar(cnn)
+        Return ds
+    End Function
+
+    Function DsRecorrerDescripcion(codigo_de_busqueda As Int64, codigo_empresa As Int64) As DataSet
+
+        ser = New BD.ABD
+        cnn = New SqlConnection
+        cnn = ser.Abrir
+        da = New SqlDataAdapter
+        sql = ""
+        sql = "SELECT V.CODVENTA, V.CODCLIENTE, V.CODMONEDA, V.CODCOMPROBANTE, V.CODSUCURSAL, ISNULL(V.CODCLIENTEPROFESIONAL,0) AS CODCLIENTEPROFESIONAL, " &
+        "V.COMISIONPROFESIONAL, " & "CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, V.TOTALEXENTA, V.TOTALGRAVADA, " &
+        "V.TOTALIVA, V.TOTALDESCUENTO, V.COTIZACION1, V.COTIZACION2, V.NUMVENTA, V.FECGRA, V.TIPOVENTA, V.MODALIDADPAGO, V.CODVENDEDOR, " &
+        "RTRIM(U.DESUSUARIO) AS USUARIO, " &
+        "/*ISNULL(R.CODRUTA,0) AS CODRUTA, ISNULL(RTRIM(R.DESRUTA), ' ') AS DESRUTA, ISNULL(RTRIM(R.NUMRUTA),' ') AS NUMRUTA, */" &
+        "RTRIM(VD.NUMVENDEDOR) AS NUMVENDEDOR, " & "RTRIM(VD.DESVENDEDOR) AS DESVENDEDOR, " & "RTRIM(C.NUMCLIENTE) AS NUMCLIENTE, (RTRIM(C.APELLIDO)+', ' + RTRIM(C.NOMBRE)) AS NOMBRECLIENTE, " &
+        "C.MAYORISTA, " &
+        "ISNULL((SELECT RTRIM(CL.NUMCLIENTE) FROM CLIENTES CL WHERE V.CODCLIENTEPROFESIONAL=CL.CODCLIENTE), '') AS NUMCLIENTEPROFESIONAL, " &
+        "ISNULL((SELECT (RTRIM(CL.APELLIDO)+', ' + RTRIM(CL.NOMBRE)) FROM CLIENTES CL WHERE V.CODCLIENTEPROFESIONAL=CL.CODCLIENTE), '') AS NOMBRECLIENTEPROFESIONAL, " &
+        "RTRIM(M.NUMMONEDA) AS NUMMONEDA, " & "RTRIM(M.DESMONEDA) AS DESMONEDA, " & "RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, " & "RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
+        "RTRIM(TC.NUMTIPOCOMPRO) AS NUMTIPOCOMPRO, " & "RTRIM(TC.DESCOMPROBANTE) AS DESCOMPROBANTE, " & "V.PORCENTAJEDESCUENTO, V.ESTADO, V.TIPOPRECIO, V.DIRENVIO, " &
+        "RTRIM(CP.NUMCONDICION) AS NUMCONDICION, V.CODCONDICION, " & "RTRIM(CP.DESCONDICION) AS DESCONDICION, " & "RTRIM(TL.NUMLISTA) AS NUMLISTA, " & "V.CODLISTA, " &
+        "ISNULL(C.BCO,'') AS BCO," & "RTRIM(TL.DESLISTA) AS DESLISTA, " & "/*RTRIM(CH.NUMCHOFER) AS NUMCHOFER, V.CODCHOFER, " & "RTRIM(CH.DESCHOFER) AS DESCHOFER, */" &
+        "ISNULL(PD.CODPEDIDO, 0) AS CODPEDIDO, V.ENTREGADO, " &
+        "ISNULL(IIF(ISNULL(V.WHATSAPP,'') = '', IIF(ISNULL(C.WHATSAPP,0) = 1,'W', ''), V.WHATSAPP), '') AS WHATSAPP, " &
+        "ISNULL('PEDIDO ' + (RTRIM(TCP.NUMTIPOCOMPRO) + ' - Nº ' + RTRIM(PD.NUMPEDIDO)), 'SIN PEDIDO') AS NUMPEDIDO, " &
+        "V.CUOTAS, V.CODCOBRADOR, CB.NUMCOBRADOR, CB.DESCOBRADOR, " &
+        "C.RUC, C.BARRIO, C.CONDICIONVENTA, " &
+        " CD.CODCIUDAD, CD.DESCIUDAD, CD.NUMCIUDAD, " &
+        "V.HORARIO, V.LLAMAR, V.LLAMARDESDE, V.LLAMARHASTA, V.COBRARDESDE, V.COBRARHASTA, " &
+        "V.CODSUCCOBRADOR, SC.DESSUCURSALCOB, SC.NUMSUCURSALCOB, ISNULL(C.CLIENTEEXENTO,0) AS CLIENTEEXENTO, " &
+             "NROTIMBRADO,ISNULL(RTRIM(LTRIM(V.OC)),'') AS OC " &
+        "FROM VENTAS V INNER JOIN CLIENTES C ON V.CODCLIENTE = C.CODCLIENTE " &
+        "INNER JOIN MONEDA M ON V.CODMONEDA = M.CODMONEDA " &
+        "INNER JOIN VENDEDOR VD ON V.CODVENDEDOR = VD.CODVENDEDOR " &
+        "INNER JOIN SUCURSAL S ON V.CODSUCURSAL = S.CODSUCURSAL " &
+        "INNER JOIN TIPOCOMPROBANTE TC ON V.CODCOMPROBANTE = TC.CODCOMPROBANTE " &
+        "INNER JOIN CONDICIONPAGO CP ON V.CODCONDICION = CP.CODCONDICION " &
+        "INNER JOIN TIPOLISTA TL ON V.CODLISTA = TL.CODLISTA " &
+        "/*INNER JOIN CHOFERES CH ON V.CODCHOFER = CH.CODCHOFER " &
+        "INNER JOIN RUTAS R ON V.CODRUTA = R.CODRUTA */INNER JOIN USUARIO U ON U.CODUSUARIO = V.CODUSUARIO " &
+               "LEFT OUTER JOIN CIUDAD CD ON C.CODCIUDAD = CD.CODCIUDAD " &
+               "LEFT OUTER JOIN SUCURSAL_COB SC ON V.CODSUCCOBRADOR = SC.CODSUCURSALCOB " &
+               "LEFT OUTER JOIN COBRADOR CB ON V.CODCOBRADOR = CB.CODCOBRADOR " &
+               "LEFT OUTER JOIN PEDIDO PD ON PD.CODPEDIDO = V.CODPEDIDO " &
+               "LEFT OUTER JOIN TIPOCOMPROBANTE TCP ON TCP.CODCOMPROBANTE = PD.CODCOMPROBANTE " &
+        "WHERE V.CODVENTA = " & codigo_de_busqueda & " AND V.ESTADO <> 5 "
+
+        da = New SqlDataAdapter(sql, cnn)
+        ds = New DataSet
+        da.Fill(ds)
+        ser.Cerrar(cnn)
+        Return ds
+    End Function
+
+    Function drDetalle(codigo_venta As Int64) As SqlDataReader
+
+        ser = New BD.ABD
+        cnn = ser.Abrir
+        sql = ""
+        sql = "SELECT V.CODVENTA, V.CODPRODUCTO, V.CANTIDADVENTA, ISNULL(V.COSTOPROMEDIO,0) AS COSTOPROMEDIO, " &
+        "V.PRECIOVENTABRUTO, V.PRECIOVENTANETO, V.PRECIOVENTALISTA, " &
+        "V.COSTOULTIMO, V.IVA, V.[DESC], V.PORCENCOMI, " &
+        "RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, " & "ISNULL(RTRIM(V.DESCRIPCIONPRODUCTO),'') AS DESPRODUCTO, " & "P.CODMONEDA, P.GARANTIA, P.CODIVA, " &
+        "I.COHEFICIENTE, " &
+        "V.[DESC] AS DESCUENTOLINEA, " & "ISNULL(V.LINEAPEDIDO, 0) AS LINEAPEDIDO " &
+        "FROM VENTASDETALLE V INNER JOIN PRODUCTOS P ON V.CODPRODUCTO = P.CODPRODUCTO " &
+        "INNER JOIN IVA I ON I.CODIVA = P.CODIVA " & "WHERE V.CODVENTA = " & codigo_venta & " order by v.LINEANUMERO"
+
+        Try
+            cmd = New SqlCommand(sql, cnn)
+            cmd.CommandTimeout = 5000
+            dr = cmd.ExecuteReader
+
+            Return dr
+
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        Finally
+
+        End Try
+
+    End Function
+    Function Productos_Datos(codigo_de_producto As Int64, codigo_empresa As Int64, codigo_sucursal As Int64, codigo_tipolista As Int64, codigo_moneda As Int64) As DataSet
+
+        cnn = New SqlConnection
+        da = New SqlDataAdapter
+        cnn = ser.Abrir
+        sql = ""
+        sql = "DECLARE @EMPRE NUMERIC(9), @SUCU NUMERIC(9), @TIPOLI NUMERIC(9), @MONEDAVENTA NUMERIC(9) " &
+            "SET @EMPRE = " & codigo_empresa & " SET @SUCU = " & codigo_sucursal & " SET @TIPOLI = " & codigo_tipolista & " SET @MONEDAVENTA = " & codigo_moneda & " " &
+        "SELECT P.CODPRODUCTO, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, P.CODFAMILIA, P.CODLINEA, P.CODRUBRO, P.CODIVA, " &
+        "P.CODMEDIDA, P.CODMONEDA, P.CODESTADOPRODUCTO, ISNULL(P.CUENTAMERCADERIA,0)AS CODCUENTAMERCADERIA , " &
+        "ISNULL(P.CUENTAVENTA,0) AS CODCUENTAVENTA, ISNULL(P.CUENTACOSTO,0) AS CODCUENTACOSTO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, " &
+        "P.COSTOANTERIOR, ISNULL(P.STOCKMINIMO,0) AS STOCKMINIMO, ISNULL(P.STOCKMAXIMO,0) AS STOCKMAXIMO , P.FECHAINGRESO, " &
+        "ISNULL(RTRIM(P.CODIGOORIGINAL),'') AS CODIGOORIGINAL, " & "ISNULL(P.PORCENCOMI,0) AS PORCENCOMI, " & "ISNULL(P.ULTIMOCOSTO,0) AS ULTIMOCOSTO, " &
+        "P.PRODUCTOACTIVO, " & "ISNULL(P.COSTOPP,0) AS COSTOPP, " & "ISNULL(TL.CODLISTA,0) AS CODLISTA, " & "ISNULL(RTRIM(TL.NUMLISTA),'') AS NUMLISTA, " &
+        "ISNULL(RTRIM(TL.DESLISTA),'') DESLISTA, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(F.NUMFAMILIA) AS NUMFAMILIA FROM FAMILIA F WHERE P.CODFAMILIA = F.CODFAMILIA AND F.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMFAMILIA, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(F.DESFAMILIA) AS DESFAMILIA FROM FAMILIA F WHERE P.CODFAMILIA = F.CODFAMILIA AND F.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESFAMILIA, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(L.NUMLINEA) AS NUMLINEA FROM LINEA L WHERE P.CODLINEA = L.CODLINEA AND L.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMLINEA, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(L.DESLINEA) AS DESLINEA FROM LINEA L WHERE P.CODLINEA = L.CODLINEA AND L.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESLINEA, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(R.NUMRUBRO) AS NUMRUBRO FROM RUBRO R WHERE P.CODRUBRO = R.CODRUBRO AND R.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMRUBRO, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(R.DESRUBRO) AS DESRUBRO FROM RUBRO R WHERE P.CODRUBRO = R.CODRUBRO AND R.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESRUBRO, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(I.NUMIVA) AS NUMIVA FROM IVA I WHERE P.CODIVA = I.CODIVA AND I.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMIVA, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(I.DESIVA) AS DESIVA FROM IVA I WHERE P.CODIVA = I.CODIVA AND I.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESIVA, " &
+        "ISNULL((SELECT ISNULL(I.PORCENTAJEIVA,0) AS PORCENTAJEIVA FROM IVA I WHERE P.CODIVA = I.CODIVA AND I.CODEMPRESA = @EMPRE),0) AS PORCENTAJEIVA, " &
+        "ISNULL((SELECT ISNULL(I.COHEFICIENTE,0) AS COHEFICIENTEIVA FROM IVA I WHERE P.CODIVA = I.CODIVA AND I.CODEMPRESA = @EMPRE),0) AS COHEFICIENTEIVA, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(M.NUMMONEDA) AS NUMMONEDA FROM MONEDA M WHERE P.CODMONEDA = M.CODMONEDA AND M.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMMONEDA, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(M.DESMONEDA) AS DESMONEDA FROM MONEDA M WHERE P.CODMONEDA = M.CODMONEDA AND M.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESMONEDA, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(U.NUMMEDIDA) AS NUMMEDIDA FROM UNIDADMEDIDA U WHERE P.CODMEDIDA = U.CODMEDIDA AND U.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMMEDIDA, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(U.DESMEDIDA) AS DESMEDIDA FROM UNIDADMEDIDA U WHERE P.CODMEDIDA = U.CODMEDIDA AND U.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESMEDIDA, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(E.NUMESTADOPRODUCTO) AS NUMESTADPRODUCTO FROM ESTADOPRODUCTO E WHERE P.CODESTADOPRODUCTO = E.CODESTADOPRODUCTO AND E.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMESTADOPRODUCTO, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(E.DESESTADOPRODUCTO) AS DESESTADPRODUCTO FROM ESTADOPRODUCTO E WHERE P.CODESTADOPRODUCTO = E.CODESTADOPRODUCTO AND E.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESESTADOPRODUCTO, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(D.NUMDESCUENTO) AS NUMDESCUENTO FROM DESCUENTOPRODUCTO D WHERE P.CODDESCUENTO = D.CODDESCUENTO AND D.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMDESCUENTO, " &
+        "ISNULL((SELECT ISNULL(D.PORCENTAJEDESCUENTO,0) AS PORCENTAJEDESCUENTO FROM DESCUENTOPRODUCTO D WHERE P.CODDESCUENTO = D.CODDESCUENTO AND D.CODEMPRESA = @EMPRE),0) AS PORCENTAJEDESCUENTO, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(PLA.NUMPLANCUENTA) AS CUENTA1 FROM PLANCUENTAS PLA WHERE P.CUENTAMERCADERIA = PLA.CODPLANCUENTA AND PLA.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMCTAMER, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(PLA.DESPLANCUENTA) AS DESCUENTA1 FROM PLANCUENTAS PLA WHERE P.CUENTAMERCADERIA = PLA.CODPLANCUENTA AND PLA.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESCTAMER, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(PLA.NUMPLANCUENTA) AS CUENTA2 FROM PLANCUENTAS PLA WHERE P.CUENTAVENTA = PLA.CODPLANCUENTA AND PLA.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMCTAVTA, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(PLA.DESPLANCUENTA) AS DESCUENTA2 FROM PLANCUENTAS PLA WHERE P.CUENTAVENTA = PLA.CODPLANCUENTA AND PLA.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESCTAVTA, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(PLA.NUMPLANCUENTA) AS CUENTA3 FROM PLANCUENTAS PLA WHERE P.CUENTACOSTO = PLA.CODPLANCUENTA AND PLA.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMCTACOSTO, " &
+        "ISNULL(RTRIM(CAST((SELECT RTRIM(PLA.DESPLANCUENTA) AS DESCUENTA3 FROM PLANCUENTAS PLA WHERE P.CUENTACOSTO = PLA.CODPLANCUENTA AND PLA.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESCTACOSTO, " &
+        "ISNULL((SELECT ISNULL(PR.PRECIOVENTA,0) AS PRECIOVENTA FROM PRECIO PR, PRECIOPRIORIDAD PP WHERE P.CODPRODUCTO = PR.CODPRODUCTO " &
+        "AND PR.CODEMPRESA = @EMPRE AND PR.CODSUCURSAL = @SUCU AND PR.CODLISTA = @TIPOLI AND PR.CODMONEDA = @MONEDAVENTA AND PR.CODPRIORIDAD = PP.CODPRIORIDAD AND PP.ORDEN = 1),0) AS PRECIOVENTA " &
+        "FROM PRODUCTOS P LEFT OUTER JOIN PRECIO PR ON PR.CODPRODUCTO = P.CODPRODUCTO LEFT OUTER JOIN TIPOLISTA TL ON PR.CODLISTA = TL.CODLISTA " &
+        "WHERE P.CODPRODUCTO = " & codigo_de_producto & " AND P.CODEMPRESA = " & codigo_empresa & ""
+
+        da = New SqlDataAdapter(sql, cnn)
+        ds = New DataSet
+        da.Fill(ds)
+        ser.Cerrar(cnn)
+        Return ds
+    End Function
+
+    Function BuscarConfiguracion(Codigo_Empresa As Int64) As SqlDataReader
+
+        ser = New BD.ABD
+        cnn = ser.Abrir
+        sql = ""
+        sql = "SELECT V.CODCONFIG, V.CODEMPRESA, " &
+      "isnull(V.VENCIMIENTOFACTURA, 0) as VENCIMIENTOFACTURA, " &
+      " isnull(V.PORCIENTODESCUENTO, 0) as PORCIENTODESCUENTO, " &
+      " isnull(V.CONTROLLIMITE, 0) as CONTROLLIMITE, " &
+      " isnull(V.MODIFICAPRECIO, 0) as MODIFICAPRECIO, " &
+      " isnull(V.STOCKNEGATIVO, 0) as STOCKNEGATIVO, " &
+      " isnull(V.PORCINTERESCRED, 0) as PORCINTERESCRED" &
+        " FROM VENTASCONFIG V" &
+        " WHERE V.CODEMPRESA = " & Codigo_Empresa & ""
+
+        Try
+            cmd = New SqlCommand(sql, cnn)
+            dr = cmd.ExecuteReader
+
+            Return dr
+
+        Catch ex As Exception
+
+        Finally
+
+        End Try
+
+    End Function
+
+    Function drfaccob(codigo_venta As Int64) As SqlDataReader
+
+        ser = New BD.ABD
+        cnn = ser.Abrir
+        sql = ""
+        sql = "select f.codventa, f.codnumerocuota as cuota, f.importecuota as importe, f.fechavcto as vencimiento, f.fecgra from facturacobrar f where f.codventa = " & codigo_venta & " "
+        Try
+            cmd = New SqlCommand(sql, cnn)
+            dr = cmd.ExecuteReader
+            Return dr
+        Finally
+        End Try
+
+    End Function
+
+    Function Producto_Sucursal(codigo_de_producto As Int64, codigo_sucursal As Int64) As SqlDataReader
+
+        ser = New BD.ABD
+        cnn = ser.Abrir
+        sql = ""
+        sql = "SELECT ISNULL(PS.CANTIDAD,0) AS CANTIDAD FROM PRODUCTOSUCURSAL PS, SUCURSAL S WHERE PS.CODPRODUCTO = " & codigo_de_producto & " AND PS.CODSUCURSAL = " & codigo_sucursal & " AND PS.CODSUCURSAL = S.CODSUCURSAL "
+        Try
+            cmd = New SqlCommand(sql, cnn)
+            dr = cmd.ExecuteReader
+            Return dr
+        Catch ex As Exception
+        Finally
+        End Try
+
+    End Function
+
+    Function Producto_Precio(codigo_de_producto As Int64, codigo_empresa As Int64, codigo_sucursal As Int64) As DataSet
+
+        cnn = New SqlConnection
+        cnn = ser.Abrir
+        da = New SqlDataAdapter
+        sql = ""
+        sql = "DECLARE @empre numeric(9), @sucu numeric(9) " &
+        "set @empre = " & codigo_empresa & " set @sucu = " & codigo_sucursal & " " &
+        "SELECT PR.CODPRODUCTO, PR.CODLISTA, PR.CODPRIORIDAD, PR.CODMONEDA, " & "ISNULL(PR.CODLISTA,0) AS CODLISTA, " & "ISNULL(PR.PRECIOVENTA,0) AS PRECIOVENTA FROM PRECIO PR " &
+        "WHERE PR.CODPRODUCTO = " & codigo_de_producto & " AND PR.CODEMPRESA = @EMPRE "
+        Try
+            da = New SqlDataAdapter(sql, cnn)
+            ds = New DataSet
+            da.Fill(ds)
+            ser.Cerrar(cnn)
+            Return ds
+        Catch Ex As Exception
+            MsgBox(Ex.ToString)
+        End Try
+
+    End Function
+
+    Function OrdenPrioridad(campo_Cod As String, campo_Num As String, campo_Des As String, nombre_tabla As String, valor_empresa As Int64) As DataSet
+
+        cnn = New SqlConnection
+        cnn = ser.Abrir
+
+        da = New SqlDataAdapter
+        sql = ""
+        sql = "SELECT  " & campo_Cod & " , rtrim(" & campo_Num & ") as " & campo_Num &
+            " , rtrim(" & campo_Des & ") as  " & campo_Des & "  FROM " &
+             nombre_tabla & "  WHERE CODEMPRESA = " & valor_empresa & "  AND ORDEN = 1"
+        da = New SqlDataAdapter(sql, cnn)
+        ds = New DataSet
+        da.Fill(ds)
+        ser.Cerrar(cnn)
+        Return ds
+    End Function
+
+    Function CargarComprobantes(codigo_empresa As Int64, condicion As String) As SqlDataReader
+        ser = New BD.ABD
+        cnn = ser.Abrir
+        sql = ""
+        sql = "SELECT V.CODVENTA, V.CODCLIENTE, V.CODMONEDA, V.CODCOMPROBANTE, V.CODSUCURSAL, V.FECHAVENTA, " &
+              "ISNULL(V.TOTALEXENTA, 0) AS TOTALEXENTA, ISNULL(V.TOTALGRAVADA, 0) AS TOTALGRAVADA, " &
+              "ISNULL(V.TOTALIVA, 0) AS TOTALIVA, ISNULL(V.TOTALDESCUENTO, 0) AS TOTALDESCUENTO, " &
+              "ISNULL(V.COTIZACION1, 0) AS COTIZACION1, ISNULL(V.COTIZACION2, 0) AS COTIZACION2, V.NUMVENTA, " &
+              "V.FECGRA, ISNULL(V.TIPOVENTA, 0) AS TIPOVENTA, V.MODALIDADPAGO, V.CODVENDEDOR, RTRIM(VD.NUMVENDEDOR) AS NUMVENDEDOR, " &
+              "RTRIM(VD.DESVENDEDOR) AS DESVENDEDOR, RTRIM(C.NUMCLIENTE) AS NUMCLIENTE, " &
+              "(RTRIM(C.APELLIDO)+', ' + RTRIM(C.NOMBRE)) AS NOMBRECLIENTE, ISNULL(C.DIASVENCIMIENTO, 0) AS DIASVENCIMIENTO, " &
+              "RTRIM(M.NUMMONEDA) AS NUMMONEDA, " &
+              "RTRIM(M.DESMONEDA) AS DESMONEDA, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, " &
+              "RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(TC.NUMTIPOCOMPRO) AS NUMTIPOCOMPRO, " &
+              "RTRIM(TC.DESCOMPROBANTE) AS DESCOMPROBANTE, ISNULL(V.PORCENTAJEDESCUENTO, 0) AS " &
+              "PORCENTAJEDESCUENTO, V.ESTADO FROM VENTAS V, CLIENTES C, MONEDA M, SUCURSAL S, " &
+              "TIPOCOMPROBANTE TC, VENDEDOR VD WHERE V.CODEMPRESA = " & codigo_empresa & " AND " &
+              "V.CODCLIENTE = C.CODCLIENTE AND " &
+              "V.CODMONEDA = M.CODMONEDA AND V.CODCOMPROBANTE = TC.CODCOMPROBANTE AND " &
+              "V.CODSUCURSAL = S.CODSUCURSAL AND V.CODVENDEDOR = VD.CODVENDEDOR AND V.ESTADO = 9 "
+
+        sql = sql & condicion
+        Try
+            cmd = New SqlCommand(sql, cnn)
+            cmd.CommandTimeout = 5000
+            dr = cmd.ExecuteReader
+            Return dr
+        Finally
+        End Try
+    End Function
+End Class

@@ -1,0 +1,305 @@
+Namespace Stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class ActualizarStockMinimo
+    Inherits System.Windows.Forms.Form
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents WinPopup1 As WinPopup.WinPopup
+    Friend WithEvents TopLeftColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents BottomRightColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents cmdSalir As System.Windows.Forms.Button
+    Friend WithEvents cmdVerificar As System.Windows.Forms.Button
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents cmdConsulta As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents Fecha1 As Fecha.Fecha
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(ActualizarStockMinimo))
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.WinPopup1 = New WinPopup.WinPopup()
+        Me.TopLeftColor = New LaMarvin.Windows.Forms.ColorPicker()
+        Me.BottomRightColor = New LaMarvin.Windows.Forms.ColorPicker()
+        Me.cmdVerificar = New System.Windows.Forms.Button()
+        Me.cmdSalir = New System.Windows.Forms.Button()
+        Me.TextBox3 = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.cmdConsulta = New System.Windows.Forms.Button()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.ComboBox1 = New System.Windows.Forms.ComboBox()
+        Me.TextBox1 = New System.Windows.Forms.TextBox()
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.Fecha1 = New Fecha.Fecha()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.GroupBox1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.BackColor = System.Drawing.Color.Transparent
+        Me.GroupBox1.Controls.Add(Me.Label1)
+        Me.GroupBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 16.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.GroupBox1.Location = New System.Drawing.Point(40, 144)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(632, 144)
+        Me.GroupBox1.TabIndex = 499
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = " A T E N C I O N  !!!"
+        '
+        'Label1
+        '
+        Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(16, 32)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(600, 96)
+        Me.Label1.TabIndex = 0
+        Me.Label1.Text = "Label1"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'WinPopup1
+        '
+        Me.WinPopup1.BackColor = System.Drawing.SystemColors.ActiveCaption
+        Me.WinPopup1.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.WinPopup1.Location = New System.Drawing.Point(480, 216)
+        Me.WinPopup1.Name = "WinPopup1"
+        Me.WinPopup1.Size = New System.Drawing.Size(230, 100)
+        Me.WinPopup1.TabIndex = 501
+        Me.WinPopup1.Visible = False
+        Me.WinPopup1.WinPopupAutoHide = False
+        Me.WinPopup1.WinPopupAutoShow = False
+        Me.WinPopup1.WinPopupGosth = False
+        Me.WinPopup1.WinPopupGosthSpeed = 25
+        '
+        'TopLeftColor
+        '
+        Me.TopLeftColor.Color = System.Drawing.Color.LightCoral
+        Me.TopLeftColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold)
+        Me.TopLeftColor.ForeColor = System.Drawing.Color.Cyan
+        Me.TopLeftColor.Location = New System.Drawing.Point(0, 0)
+        Me.TopLeftColor.Name = "TopLeftColor"
+        Me.TopLeftColor.Size = New System.Drawing.Size(12, 12)
+        Me.TopLeftColor.TabIndex = 502
+        Me.TopLeftColor.Text = "ColorPicker1"
+        Me.TopLeftColor.TextDisplayed = False
+        '
+        'BottomRightColor
+        '
+        Me.BottomRightColor.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.BottomRightColor.Color = System.Drawing.Color.PapayaWhip
+        Me.BottomRightColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold)
+        Me.BottomRightColor.Location = New System.Drawing.Point(701, 338)
+        Me.BottomRightColor.Name = "BottomRightColor"
+        Me.BottomRightColor.Size = New System.Drawing.Size(12, 12)
+        Me.BottomRightColor.TabIndex = 503
+        Me.BottomRightColor.Text = "ColorPicker1"
+        Me.BottomRightColor.TextDisplayed = False
+        '
+        'cmdVerificar
+        '
+        Me.cmdVerificar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdVerificar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdVerificar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdVerificar.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdVerificar.Location = New System.Drawing.Point(464, 320)
+        Me.cmdVerificar.Name = "cmdVerificar"
+        Me.cmdVerificar.Size = New System.Drawing.Size(96, 23)
+        Me.cmdVerificar.TabIndex = 507
+        Me.cmdVerificar.Text = "&Verificar"
+        '
+        'cmdSalir
+        '
+        Me.cmdSalir.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdSalir.BackColor = System.Drawing.Color.Transparent
+        Me.cmdSalir.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdSalir.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdSalir.Location = New System.Drawing.Point(560, 320)
+        Me.cmdSalir.Name = "cmdSalir"
+        Me.cmdSalir.Size = New System.Drawing.Size(96, 23)
+        Me.cmdSalir.TabIndex = 508
+        Me.cmdSalir.Text = "&Salir"
+        '
+        'TextBox3
+        '
+        Me.TextBox3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox3.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox3.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox3.Location = New System.Drawing.Point(208, 96)
+        Me.TextBox3.MaxLength = 25
+        Me.TextBox3.Name = "TextBox3"
+        Me.TextBox3.Size = New System.Drawing.Size(128, 20)
+        Me.TextBox3.TabIndex = 509
+        Me.TextBox3.Text = "TEXTBOX3"
+        '
+        'Label2
+        '
+        Me.Label2.BackColor = System.Drawing.Color.Transparent
+        Me.Label2.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label2.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label2.Location = New System.Drawing.Point(48, 96)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(152, 20)
+        Me.Label2.TabIndex = 510
+        Me.Label2.Text = "Producto"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label10
+        '
+        Me.Label10.BackColor = System.Drawing.Color.Transparent
+        Me.Label10.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label10.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label10.Location = New System.Drawing.Point(344, 96)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(320, 20)
+        Me.Label10.TabIndex = 511
+        Me.Label10.Text = "Label10"
+        Me.Label10.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'cmdConsulta
+        '
+        Me.cmdConsulta.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdConsulta.BackColor = System.Drawing.Color.Transparent
+        Me.cmdConsulta.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdConsulta.Image = CType(resources.GetObject("cmdConsulta.Image"), System.Drawing.Image)
+        Me.cmdConsulta.Location = New System.Drawing.Point(664, 16)
+        Me.cmdConsulta.Name = "cmdConsulta"
+        Me.cmdConsulta.Size = New System.Drawing.Size(40, 40)
+        Me.cmdConsulta.TabIndex = 512
+        '
+        'Label3
+        '
+        Me.Label3.BackColor = System.Drawing.Color.Transparent
+        Me.Label3.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label3.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label3.Location = New System.Drawing.Point(48, 24)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(152, 20)
+        Me.Label3.TabIndex = 513
+        Me.Label3.Text = "Periodo*"
+        Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label3.Visible = False
+        '
+        'Label4
+        '
+        Me.Label4.BackColor = System.Drawing.Color.Transparent
+        Me.Label4.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label4.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label4.Location = New System.Drawing.Point(48, 48)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(152, 20)
+        Me.Label4.TabIndex = 514
+        Me.Label4.Text = "Intervalo*"
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'ComboBox1
+        '
+        Me.ComboBox1.Location = New System.Drawing.Point(208, 24)
+        Me.ComboBox1.Name = "ComboBox1"
+        Me.ComboBox1.Size = New System.Drawing.Size(128, 21)
+        Me.ComboBox1.TabIndex = 515
+        Me.ComboBox1.Visible = False
+        '
+        'TextBox1
+        '
+        Me.TextBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox1.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox1.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox1.Location = New System.Drawing.Point(208, 48)
+        Me.TextBox1.MaxLength = 25
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(80, 20)
+        Me.TextBox1.TabIndex = 516
+        Me.TextBox1.Text = "TEXTBOX1"
+        '
+        'Fecha1
+        '
+        Me.Fecha1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Fecha1.FechaDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.Fecha1.Location = New System.Drawing.Point(208, 72)
+        Me.Fecha1.MaxLength = 10
+        Me.Fecha1.Name = "Fecha1"
+        Me.Fecha1.Size = New System.Drawing.Size(80, 20)
+        Me.Fecha1.TabIndex = 518
+        Me.Fecha1.Text = "Fecha1"
+        '
+        'Label6
+        '
+        Me.Label6.BackColor = System.Drawing.Color.Transparent
+        Me.Label6.Location = New System.Drawing.Point(48, 72)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(152, 23)
+        Me.Label6.TabIndex = 517
+        Me.Label6.Text = "Hasta Fecha"
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label5
+        '
+        Me.Label5.BackColor = System.Drawing.Color.Transparent
+        Me.Label5.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label5.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label5.Location = New System.Drawing.Point(296, 48)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(320, 20)
+        Me.Label5.TabIndex = 519
+        Me.Label5.Text = "Label5"
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'ActualizarStockMinimo
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(712, 350)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.Fecha1)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.TextBox1)
+        Me.Controls.Add(Me.ComboBox1)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.cmdConsulta)
+        Me.Controls.Add(Me.TextBox3)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label10)
+        Me.Controls.Add(Me.cmdSalir)
+        Me.Controls.Add(Me.cmdVerificar)
+        Me.Controls.Add(Me.BottomRightColor)
+        Me.Controls.Add(Me.TopLeftColor)
+        Me.Controls.Add(Me.WinPopup1)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.KeyPreview = True
+        Me.Name = "ActualizarStockMinimo"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Actualizar Stock Mínimo"
+        Me.GroupBox1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,73 @@
+Namespace stock
+Partial Public Class AnalisisPresupuesto
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents dgDetalle As System.Windows.Forms.DataGrid
+    Friend WithEvents TopLeftColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents BottomRightColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents TxtMoneda12 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents TextBox17 As System.Windows.Forms.TextBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents WinPopup1 As WinPopup.WinPopup
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents rbCotizacion1Venta As System.Windows.Forms.RadioButton
+    Friend WithEvents rbCotizacion1Compra As System.Windows.Forms.RadioButton
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda1 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda2 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda3 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda11 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda10 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda9 As TxtMoneda.TxtMoneda
+    Private WithEvents cmdBuscaCod As System.Windows.Forms.PictureBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda5 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda6 As TxtMoneda.TxtMoneda
+    Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtMoneda7 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda8 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda13 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda14 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda15 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda16 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda17 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMonedaTmp As TxtMoneda.TxtMoneda
+    Friend WithEvents TextBox9 As System.Windows.Forms.TextBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda26 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda18 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda19 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents TextBox8 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox13 As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+End Class
+End Namespace

@@ -1,0 +1,1032 @@
+Namespace Stock
+Partial Class ApoyoSocialVale
+    Inherits System.Windows.Forms.Form
+
+    'NOTA: el Diseñador de Windows Forms requiere el siguiente procedimiento
+    'Se puede modificar usando el Diseñador de Windows Forms.  
+    'No lo modifique con el editor de código.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(ApoyoSocialVale))
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.cmdEliminar = New System.Windows.Forms.Button()
+        Me.cmdNuevo = New System.Windows.Forms.Button()
+        Me.cmdPrimero = New System.Windows.Forms.Button()
+        Me.cmdBuscar = New System.Windows.Forms.Button()
+        Me.cmdCancelar = New System.Windows.Forms.Button()
+        Me.cmdGrabar = New System.Windows.Forms.Button()
+        Me.cmdModificar = New System.Windows.Forms.Button()
+        Me.cmdUltimo = New System.Windows.Forms.Button()
+        Me.cmdSiguiente = New System.Windows.Forms.Button()
+        Me.cmdAnterior = New System.Windows.Forms.Button()
+        Me.Volcar2 = New System.Windows.Forms.PictureBox()
+        Me.Borrar2 = New System.Windows.Forms.PictureBox()
+        Me.Button1 = New System.Windows.Forms.Button()
+        Me.TopLeftColor = New LaMarvin.Windows.Forms.ColorPicker()
+        Me.BottomRightColor = New LaMarvin.Windows.Forms.ColorPicker()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.Label18 = New System.Windows.Forms.Label()
+        Me.TxtMoneda12 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.txtNumSucursal = New System.Windows.Forms.TextBox()
+        Me.TextBox6 = New System.Windows.Forms.TextBox()
+        Me.TxtMoneda2 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda19 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.TextBox1 = New System.Windows.Forms.TextBox()
+        Me.TxtMoneda18 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label28 = New System.Windows.Forms.Label()
+        Me.TextBox7 = New System.Windows.Forms.TextBox()
+        Me.Label29 = New System.Windows.Forms.Label()
+        Me.TxtMoneda6 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda4 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda3 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label13 = New System.Windows.Forms.Label()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.TextBox9 = New System.Windows.Forms.TextBox()
+        Me.Volcar1 = New System.Windows.Forms.PictureBox()
+        Me.TextBox3 = New System.Windows.Forms.TextBox()
+        Me.Borrar1 = New System.Windows.Forms.PictureBox()
+        Me.dgDetalle = New System.Windows.Forms.DataGrid()
+        Me.txtFocus = New System.Windows.Forms.TextBox()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.lblDescripSucursal = New System.Windows.Forms.Label()
+        Me.Label20 = New System.Windows.Forms.Label()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Textbox4 = New System.Windows.Forms.TextBox()
+        Me.Fecha1 = New Fecha.Fecha()
+        Me.TxtMoneda15 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TextBox10 = New System.Windows.Forms.TextBox()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.WinPopup1 = New WinPopup.WinPopup()
+        Me.Label12 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.TextBox2 = New System.Windows.Forms.TextBox()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.Label14 = New System.Windows.Forms.Label()
+        Me.TextBox5 = New System.Windows.Forms.TextBox()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.TextBox8 = New System.Windows.Forms.TextBox()
+        Me.Label11 = New System.Windows.Forms.Label()
+        Me.TextBox11 = New System.Windows.Forms.TextBox()
+        Me.Label15 = New System.Windows.Forms.Label()
+        Me.TextBox12 = New System.Windows.Forms.TextBox()
+        Me.Label16 = New System.Windows.Forms.Label()
+        Me.Label17 = New System.Windows.Forms.Label()
+        Me.TextBox13 = New System.Windows.Forms.TextBox()
+        Me.TxtMoneda1 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda5 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda7 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda8 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label19 = New System.Windows.Forms.Label()
+        Me.Label21 = New System.Windows.Forms.Label()
+        Me.Label22 = New System.Windows.Forms.Label()
+        Me.Label23 = New System.Windows.Forms.Label()
+        Me.Panel2.SuspendLayout()
+        CType(Me.dgDetalle, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'cmdEliminar
+        '
+        Me.cmdEliminar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdEliminar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdEliminar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdEliminar.Image = CType(resources.GetObject("cmdEliminar.Image"), System.Drawing.Image)
+        Me.cmdEliminar.Location = New System.Drawing.Point(3, 132)
+        Me.cmdEliminar.Name = "cmdEliminar"
+        Me.cmdEliminar.Size = New System.Drawing.Size(35, 35)
+        Me.cmdEliminar.TabIndex = 4
+        Me.ToolTip1.SetToolTip(Me.cmdEliminar, "Eliminar un Comprobante")
+        '
+        'cmdNuevo
+        '
+        Me.cmdNuevo.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdNuevo.BackColor = System.Drawing.Color.Transparent
+        Me.cmdNuevo.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdNuevo.Image = CType(resources.GetObject("cmdNuevo.Image"), System.Drawing.Image)
+        Me.cmdNuevo.Location = New System.Drawing.Point(3, 4)
+        Me.cmdNuevo.Name = "cmdNuevo"
+        Me.cmdNuevo.Size = New System.Drawing.Size(35, 35)
+        Me.cmdNuevo.TabIndex = 0
+        Me.ToolTip1.SetToolTip(Me.cmdNuevo, "Crear un nuevo Comprobante")
+        '
+        'cmdPrimero
+        '
+        Me.cmdPrimero.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdPrimero.BackColor = System.Drawing.Color.Transparent
+        Me.cmdPrimero.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdPrimero.Location = New System.Drawing.Point(35, 4)
+        Me.cmdPrimero.Name = "cmdPrimero"
+        Me.cmdPrimero.Size = New System.Drawing.Size(35, 35)
+        Me.cmdPrimero.TabIndex = 5
+        Me.cmdPrimero.Text = "<<"
+        Me.ToolTip1.SetToolTip(Me.cmdPrimero, "Ir al primer registro")
+        '
+        'cmdBuscar
+        '
+        Me.cmdBuscar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdBuscar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdBuscar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdBuscar.Image = CType(resources.GetObject("cmdBuscar.Image"), System.Drawing.Image)
+        Me.cmdBuscar.Location = New System.Drawing.Point(35, 132)
+        Me.cmdBuscar.Name = "cmdBuscar"
+        Me.cmdBuscar.Size = New System.Drawing.Size(35, 35)
+        Me.cmdBuscar.TabIndex = 9
+        Me.ToolTip1.SetToolTip(Me.cmdBuscar, "Buscar Comprobante")
+        '
+        'cmdCancelar
+        '
+        Me.cmdCancelar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdCancelar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdCancelar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdCancelar.Image = CType(resources.GetObject("cmdCancelar.Image"), System.Drawing.Image)
+        Me.cmdCancelar.Location = New System.Drawing.Point(3, 100)
+        Me.cmdCancelar.Name = "cmdCancelar"
+        Me.cmdCancelar.Size = New System.Drawing.Size(35, 35)
+        Me.cmdCancelar.TabIndex = 3
+        Me.ToolTip1.SetToolTip(Me.cmdCancelar, "Cancelar la acción actual")
+        '
+        'cmdGrabar
+        '
+        Me.cmdGrabar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdGrabar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdGrabar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdGrabar.Image = CType(resources.GetObject("cmdGrabar.Image"), System.Drawing.Image)
+        Me.cmdGrabar.Location = New System.Drawing.Point(3, 68)
+        Me.cmdGrabar.Name = "cmdGrabar"
+        Me.cmdGrabar.Size = New System.Drawing.Size(35, 36)
+        Me.cmdGrabar.TabIndex = 2
+        Me.cmdGrabar.Tag = ""
+        Me.ToolTip1.SetToolTip(Me.cmdGrabar, "Grabar el Comprobante")
+        '
+        'cmdModificar
+        '
+        Me.cmdModificar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdModificar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdModificar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdModificar.Image = CType(resources.GetObject("cmdModificar.Image"), System.Drawing.Image)
+        Me.cmdModificar.Location = New System.Drawing.Point(3, 36)
+        Me.cmdModificar.Name = "cmdModificar"
+        Me.cmdModificar.Size = New System.Drawing.Size(35, 35)
+        Me.cmdModificar.TabIndex = 1
+        Me.ToolTip1.SetToolTip(Me.cmdModificar, "Modificar un Comprobante")
+        '
+        'cmdUltimo
+        '
+        Me.cmdUltimo.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdUltimo.BackColor = System.Drawing.Color.Transparent
+        Me.cmdUltimo.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdUltimo.Location = New System.Drawing.Point(35, 100)
+        Me.cmdUltimo.Name = "cmdUltimo"
+        Me.cmdUltimo.Size = New System.Drawing.Size(35, 35)
+        Me.cmdUltimo.TabIndex = 8
+        Me.cmdUltimo.Text = ">>"
+        Me.ToolTip1.SetToolTip(Me.cmdUltimo, "Ir al últmo registro")
+        '
+        'cmdSiguiente
+        '
+        Me.cmdSiguiente.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdSiguiente.BackColor = System.Drawing.Color.Transparent
+        Me.cmdSiguiente.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdSiguiente.Location = New System.Drawing.Point(35, 68)
+        Me.cmdSiguiente.Name = "cmdSiguiente"
+        Me.cmdSiguiente.Size = New System.Drawing.Size(35, 35)
+        Me.cmdSiguiente.TabIndex = 7
+        Me.cmdSiguiente.Text = ">"
+        Me.ToolTip1.SetToolTip(Me.cmdSiguiente, "Ir al registro siguiente")
+        '
+        'cmdAnterior
+        '
+        Me.cmdAnterior.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdAnterior.BackColor = System.Drawing.Color.Transparent
+        Me.cmdAnterior.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdAnterior.Location = New System.Drawing.Point(35, 36)
+        Me.cmdAnterior.Name = "cmdAnterior"
+        Me.cmdAnterior.Size = New System.Drawing.Size(35, 35)
+        Me.cmdAnterior.TabIndex = 6
+        Me.cmdAnterior.Text = "<"
+        Me.ToolTip1.SetToolTip(Me.cmdAnterior, "Ir al registro anterior")
+        '
+        'Volcar2
+        '
+        Me.Volcar2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Volcar2.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Volcar2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Volcar2.Image = CType(resources.GetObject("Volcar2.Image"), System.Drawing.Image)
+        Me.Volcar2.Location = New System.Drawing.Point(986, 256)
+        Me.Volcar2.Name = "Volcar2"
+        Me.Volcar2.Size = New System.Drawing.Size(25, 25)
+        Me.Volcar2.TabIndex = 415
+        Me.Volcar2.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.Volcar2, "Agregar detalle")
+        '
+        'Borrar2
+        '
+        Me.Borrar2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Borrar2.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Borrar2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Borrar2.Image = CType(resources.GetObject("Borrar2.Image"), System.Drawing.Image)
+        Me.Borrar2.Location = New System.Drawing.Point(986, 280)
+        Me.Borrar2.Name = "Borrar2"
+        Me.Borrar2.Size = New System.Drawing.Size(25, 25)
+        Me.Borrar2.TabIndex = 417
+        Me.Borrar2.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.Borrar2, "Eliminar Detalle")
+        '
+        'Button1
+        '
+        Me.Button1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Button1.BackColor = System.Drawing.Color.Transparent
+        Me.Button1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Button1.Location = New System.Drawing.Point(974, 176)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(35, 32)
+        Me.Button1.TabIndex = 10
+        Me.Button1.Text = "IMP"
+        Me.ToolTip1.SetToolTip(Me.Button1, "Imprimir Comprobante")
+        '
+        'TopLeftColor
+        '
+        Me.TopLeftColor.Color = System.Drawing.SystemColors.Control
+        Me.TopLeftColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold)
+        Me.TopLeftColor.ForeColor = System.Drawing.Color.Cyan
+        Me.TopLeftColor.Location = New System.Drawing.Point(0, 0)
+        Me.TopLeftColor.Name = "TopLeftColor"
+        Me.TopLeftColor.Size = New System.Drawing.Size(12, 12)
+        Me.TopLeftColor.TabIndex = 2
+        Me.TopLeftColor.Text = "ColorPicker1"
+        Me.TopLeftColor.TextDisplayed = False
+        '
+        'BottomRightColor
+        '
+        Me.BottomRightColor.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.BottomRightColor.Color = System.Drawing.SystemColors.Control
+        Me.BottomRightColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold)
+        Me.BottomRightColor.Location = New System.Drawing.Point(1007, 565)
+        Me.BottomRightColor.Name = "BottomRightColor"
+        Me.BottomRightColor.Size = New System.Drawing.Size(12, 12)
+        Me.BottomRightColor.TabIndex = 1
+        Me.BottomRightColor.Text = "ColorPicker1"
+        Me.BottomRightColor.TextDisplayed = False
+        '
+        'Panel2
+        '
+        Me.Panel2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel2.BackColor = System.Drawing.Color.Transparent
+        Me.Panel2.Controls.Add(Me.cmdEliminar)
+        Me.Panel2.Controls.Add(Me.cmdCancelar)
+        Me.Panel2.Controls.Add(Me.cmdGrabar)
+        Me.Panel2.Controls.Add(Me.cmdNuevo)
+        Me.Panel2.Controls.Add(Me.cmdPrimero)
+        Me.Panel2.Controls.Add(Me.cmdBuscar)
+        Me.Panel2.Controls.Add(Me.cmdModificar)
+        Me.Panel2.Controls.Add(Me.cmdUltimo)
+        Me.Panel2.Controls.Add(Me.cmdSiguiente)
+        Me.Panel2.Controls.Add(Me.cmdAnterior)
+        Me.Panel2.Location = New System.Drawing.Point(938, 5)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(72, 171)
+        Me.Panel2.TabIndex = 0
+        '
+        'Label18
+        '
+        Me.Label18.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label18.BackColor = System.Drawing.Color.Transparent
+        Me.Label18.Location = New System.Drawing.Point(658, 538)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(168, 23)
+        Me.Label18.TabIndex = 463
+        Me.Label18.Text = "Importe a Pagar"
+        Me.Label18.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtMoneda12
+        '
+        Me.TxtMoneda12.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda12.AutoSize = False
+        Me.TxtMoneda12.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda12.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtMoneda12.Location = New System.Drawing.Point(839, 544)
+        Me.TxtMoneda12.Name = "TxtMoneda12"
+        Me.TxtMoneda12.ReadOnly = True
+        Me.TxtMoneda12.Size = New System.Drawing.Size(147, 20)
+        Me.TxtMoneda12.TabIndex = 459
+        Me.TxtMoneda12.Text = "txtmoneda12"
+        Me.TxtMoneda12.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda12.TxtMonedaBase = "0"
+        Me.TxtMoneda12.TxtMonedaDecimales = Nothing
+        '
+        'txtNumSucursal
+        '
+        Me.txtNumSucursal.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtNumSucursal.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtNumSucursal.Location = New System.Drawing.Point(160, 16)
+        Me.txtNumSucursal.MaxLength = 10
+        Me.txtNumSucursal.Name = "txtNumSucursal"
+        Me.txtNumSucursal.Size = New System.Drawing.Size(104, 20)
+        Me.txtNumSucursal.TabIndex = 3
+        Me.txtNumSucursal.Text = "TXTNUMSUCURSAL"
+        '
+        'TextBox6
+        '
+        Me.TextBox6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox6.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox6.Location = New System.Drawing.Point(160, 168)
+        Me.TextBox6.MaxLength = 5
+        Me.TextBox6.Name = "TextBox6"
+        Me.TextBox6.ReadOnly = True
+        Me.TextBox6.Size = New System.Drawing.Size(104, 20)
+        Me.TextBox6.TabIndex = 8
+        Me.TextBox6.Text = "TEXTBOX6"
+        '
+        'TxtMoneda2
+        '
+        Me.TxtMoneda2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda2.Location = New System.Drawing.Point(16, 280)
+        Me.TxtMoneda2.Name = "TxtMoneda2"
+        Me.TxtMoneda2.Size = New System.Drawing.Size(192, 20)
+        Me.TxtMoneda2.TabIndex = 478
+        Me.TxtMoneda2.Text = "TxtMoneda2"
+        Me.TxtMoneda2.TxtMonedaBase = "0"
+        Me.TxtMoneda2.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda19
+        '
+        Me.TxtMoneda19.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda19.AutoSize = False
+        Me.TxtMoneda19.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda19.Location = New System.Drawing.Point(839, 480)
+        Me.TxtMoneda19.Name = "TxtMoneda19"
+        Me.TxtMoneda19.ReadOnly = True
+        Me.TxtMoneda19.Size = New System.Drawing.Size(147, 20)
+        Me.TxtMoneda19.TabIndex = 12
+        Me.TxtMoneda19.Text = "TxtMoneda19"
+        Me.TxtMoneda19.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda19.TxtMonedaBase = "0"
+        Me.TxtMoneda19.TxtMonedaDecimales = Nothing
+        '
+        'Label4
+        '
+        Me.Label4.BackColor = System.Drawing.Color.Transparent
+        Me.Label4.Location = New System.Drawing.Point(-24, 91)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(176, 23)
+        Me.Label4.TabIndex = 7
+        Me.Label4.Text = "fecha"
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox1
+        '
+        Me.TextBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox1.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox1.Location = New System.Drawing.Point(832, 32)
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.TabIndex = 0
+        Me.TextBox1.Text = "TEXTBOX1"
+        '
+        'TxtMoneda18
+        '
+        Me.TxtMoneda18.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda18.Location = New System.Drawing.Point(16, 328)
+        Me.TxtMoneda18.Name = "TxtMoneda18"
+        Me.TxtMoneda18.Size = New System.Drawing.Size(192, 20)
+        Me.TxtMoneda18.TabIndex = 466
+        Me.TxtMoneda18.Text = "TxtMoneda18"
+        Me.TxtMoneda18.TxtMonedaBase = "0"
+        Me.TxtMoneda18.TxtMonedaDecimales = Nothing
+        '
+        'Label28
+        '
+        Me.Label28.BackColor = System.Drawing.Color.Transparent
+        Me.Label28.Location = New System.Drawing.Point(-24, 144)
+        Me.Label28.Name = "Label28"
+        Me.Label28.Size = New System.Drawing.Size(176, 23)
+        Me.Label28.TabIndex = 458
+        Me.Label28.Text = "Servicio"
+        Me.Label28.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox7
+        '
+        Me.TextBox7.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox7.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox7.Location = New System.Drawing.Point(160, 120)
+        Me.TextBox7.MaxLength = 30
+        Me.TextBox7.Name = "TextBox7"
+        Me.TextBox7.Size = New System.Drawing.Size(104, 20)
+        Me.TextBox7.TabIndex = 7
+        Me.TextBox7.Text = "TEXTBOX7"
+        '
+        'Label29
+        '
+        Me.Label29.BackColor = System.Drawing.Color.Transparent
+        Me.Label29.Location = New System.Drawing.Point(280, 120)
+        Me.Label29.Name = "Label29"
+        Me.Label29.Size = New System.Drawing.Size(448, 23)
+        Me.Label29.TabIndex = 459
+        Me.Label29.Text = "Label29"
+        Me.Label29.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TxtMoneda6
+        '
+        Me.TxtMoneda6.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda6.AutoSize = False
+        Me.TxtMoneda6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda6.Location = New System.Drawing.Point(839, 512)
+        Me.TxtMoneda6.Name = "TxtMoneda6"
+        Me.TxtMoneda6.ReadOnly = True
+        Me.TxtMoneda6.Size = New System.Drawing.Size(147, 20)
+        Me.TxtMoneda6.TabIndex = 13
+        Me.TxtMoneda6.Text = "TxtMoneda6"
+        Me.TxtMoneda6.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda6.TxtMonedaBase = "0"
+        Me.TxtMoneda6.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda4
+        '
+        Me.TxtMoneda4.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda4.Location = New System.Drawing.Point(232, 352)
+        Me.TxtMoneda4.Name = "TxtMoneda4"
+        Me.TxtMoneda4.Size = New System.Drawing.Size(192, 20)
+        Me.TxtMoneda4.TabIndex = 12
+        Me.TxtMoneda4.Text = "TxtMoneda4"
+        Me.TxtMoneda4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda4.TxtMonedaBase = "0"
+        Me.TxtMoneda4.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda3
+        '
+        Me.TxtMoneda3.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda3.Location = New System.Drawing.Point(816, 208)
+        Me.TxtMoneda3.Name = "TxtMoneda3"
+        Me.TxtMoneda3.Size = New System.Drawing.Size(168, 20)
+        Me.TxtMoneda3.TabIndex = 11
+        Me.TxtMoneda3.Text = "TxtMoneda3"
+        Me.TxtMoneda3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda3.TxtMonedaBase = "0"
+        Me.TxtMoneda3.TxtMonedaDecimales = Nothing
+        '
+        'Label13
+        '
+        Me.Label13.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label13.BackColor = System.Drawing.Color.Transparent
+        Me.Label13.Location = New System.Drawing.Point(850, 184)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(102, 23)
+        Me.Label13.TabIndex = 443
+        Me.Label13.Text = "total"
+        Me.Label13.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label8
+        '
+        Me.Label8.BackColor = System.Drawing.Color.Transparent
+        Me.Label8.Location = New System.Drawing.Point(16, 184)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(136, 23)
+        Me.Label8.TabIndex = 438
+        Me.Label8.Text = "donador"
+        Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TextBox9
+        '
+        Me.TextBox9.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox9.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox9.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox9.Location = New System.Drawing.Point(16, 208)
+        Me.TextBox9.MaxLength = 25
+        Me.TextBox9.Name = "TextBox9"
+        Me.TextBox9.Size = New System.Drawing.Size(320, 20)
+        Me.TextBox9.TabIndex = 10
+        Me.TextBox9.Text = "TEXTBOX9"
+        '
+        'Volcar1
+        '
+        Me.Volcar1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Volcar1.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Volcar1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Volcar1.Image = CType(resources.GetObject("Volcar1.Image"), System.Drawing.Image)
+        Me.Volcar1.Location = New System.Drawing.Point(986, 256)
+        Me.Volcar1.Name = "Volcar1"
+        Me.Volcar1.Size = New System.Drawing.Size(25, 25)
+        Me.Volcar1.TabIndex = 414
+        Me.Volcar1.TabStop = False
+        '
+        'TextBox3
+        '
+        Me.TextBox3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox3.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox3.Location = New System.Drawing.Point(160, 40)
+        Me.TextBox3.MaxLength = 5
+        Me.TextBox3.Name = "TextBox3"
+        Me.TextBox3.Size = New System.Drawing.Size(104, 20)
+        Me.TextBox3.TabIndex = 4
+        Me.TextBox3.Text = "TEXTBOX3"
+        '
+        'Borrar1
+        '
+        Me.Borrar1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Borrar1.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Borrar1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Borrar1.Image = CType(resources.GetObject("Borrar1.Image"), System.Drawing.Image)
+        Me.Borrar1.Location = New System.Drawing.Point(986, 280)
+        Me.Borrar1.Name = "Borrar1"
+        Me.Borrar1.Size = New System.Drawing.Size(25, 25)
+        Me.Borrar1.TabIndex = 416
+        Me.Borrar1.TabStop = False
+        '
+        'dgDetalle
+        '
+        Me.dgDetalle.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgDetalle.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.dgDetalle.CaptionText = "Detalle"
+        Me.dgDetalle.DataMember = ""
+        Me.dgDetalle.FlatMode = True
+        Me.dgDetalle.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.dgDetalle.Location = New System.Drawing.Point(16, 256)
+        Me.dgDetalle.Name = "dgDetalle"
+        Me.dgDetalle.Size = New System.Drawing.Size(970, 216)
+        Me.dgDetalle.TabIndex = 15
+        '
+        'txtFocus
+        '
+        Me.txtFocus.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtFocus.Location = New System.Drawing.Point(16, 256)
+        Me.txtFocus.Name = "txtFocus"
+        Me.txtFocus.Size = New System.Drawing.Size(192, 20)
+        Me.txtFocus.TabIndex = 407
+        Me.txtFocus.Text = "txtFocus"
+        '
+        'Label5
+        '
+        Me.Label5.BackColor = System.Drawing.Color.Transparent
+        Me.Label5.Location = New System.Drawing.Point(-24, 15)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(176, 23)
+        Me.Label5.TabIndex = 480
+        Me.Label5.Text = "sucursal"
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label2
+        '
+        Me.Label2.BackColor = System.Drawing.Color.Transparent
+        Me.Label2.Location = New System.Drawing.Point(-24, 39)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(176, 23)
+        Me.Label2.TabIndex = 2
+        Me.Label2.Text = "tipo comprobante"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'lblDescripSucursal
+        '
+        Me.lblDescripSucursal.BackColor = System.Drawing.Color.Transparent
+        Me.lblDescripSucursal.Location = New System.Drawing.Point(280, 15)
+        Me.lblDescripSucursal.Name = "lblDescripSucursal"
+        Me.lblDescripSucursal.Size = New System.Drawing.Size(448, 23)
+        Me.lblDescripSucursal.TabIndex = 481
+        Me.lblDescripSucursal.Text = "Label1"
+        Me.lblDescripSucursal.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label20
+        '
+        Me.Label20.BackColor = System.Drawing.Color.Transparent
+        Me.Label20.Location = New System.Drawing.Point(280, 40)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(448, 23)
+        Me.Label20.TabIndex = 36
+        Me.Label20.Text = "Label20"
+        Me.Label20.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label3
+        '
+        Me.Label3.BackColor = System.Drawing.Color.Transparent
+        Me.Label3.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label3.Location = New System.Drawing.Point(-24, 65)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(176, 23)
+        Me.Label3.TabIndex = 494
+        Me.Label3.Text = "numero"
+        Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Textbox4
+        '
+        Me.Textbox4.BackColor = System.Drawing.Color.White
+        Me.Textbox4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Textbox4.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Textbox4.ForeColor = System.Drawing.Color.IndianRed
+        Me.Textbox4.Location = New System.Drawing.Point(160, 64)
+        Me.Textbox4.Name = "Textbox4"
+        Me.Textbox4.Size = New System.Drawing.Size(104, 26)
+        Me.Textbox4.TabIndex = 5
+        Me.Textbox4.Text = "textbox4"
+        '
+        'Fecha1
+        '
+        Me.Fecha1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Fecha1.FechaDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.Fecha1.Location = New System.Drawing.Point(160, 96)
+        Me.Fecha1.MaxLength = 10
+        Me.Fecha1.Name = "Fecha1"
+        Me.Fecha1.Size = New System.Drawing.Size(104, 20)
+        Me.Fecha1.TabIndex = 6
+        Me.Fecha1.Text = "Fecha1"
+        '
+        'TxtMoneda15
+        '
+        Me.TxtMoneda15.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda15.Location = New System.Drawing.Point(16, 304)
+        Me.TxtMoneda15.Name = "TxtMoneda15"
+        Me.TxtMoneda15.Size = New System.Drawing.Size(192, 20)
+        Me.TxtMoneda15.TabIndex = 456
+        Me.TxtMoneda15.Text = "TxtMoneda15"
+        Me.TxtMoneda15.TxtMonedaBase = "0"
+        Me.TxtMoneda15.TxtMonedaDecimales = Nothing
+        '
+        'TextBox10
+        '
+        Me.TextBox10.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox10.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox10.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox10.Location = New System.Drawing.Point(16, 232)
+        Me.TextBox10.Name = "TextBox10"
+        Me.TextBox10.ReadOnly = True
+        Me.TextBox10.Size = New System.Drawing.Size(971, 20)
+        Me.TextBox10.TabIndex = 14
+        Me.TextBox10.Text = "TEXTBOX10"
+        '
+        'Label6
+        '
+        Me.Label6.BackColor = System.Drawing.Color.Transparent
+        Me.Label6.Location = New System.Drawing.Point(-24, 168)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(176, 23)
+        Me.Label6.TabIndex = 495
+        Me.Label6.Text = "moneda"
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label7
+        '
+        Me.Label7.BackColor = System.Drawing.Color.Transparent
+        Me.Label7.Location = New System.Drawing.Point(280, 144)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(448, 23)
+        Me.Label7.TabIndex = 496
+        Me.Label7.Text = "Label7"
+        Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'WinPopup1
+        '
+        Me.WinPopup1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.WinPopup1.BackColor = System.Drawing.SystemColors.ActiveCaption
+        Me.WinPopup1.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.WinPopup1.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.WinPopup1.Location = New System.Drawing.Point(672, 472)
+        Me.WinPopup1.Name = "WinPopup1"
+        Me.WinPopup1.Size = New System.Drawing.Size(230, 100)
+        Me.WinPopup1.TabIndex = 499
+        Me.WinPopup1.Visible = False
+        Me.WinPopup1.WinPopupAutoHide = False
+        Me.WinPopup1.WinPopupAutoShow = False
+        Me.WinPopup1.WinPopupGosth = False
+        Me.WinPopup1.WinPopupGosthSpeed = 25
+        '
+        'Label12
+        '
+        Me.Label12.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label12.BackColor = System.Drawing.Color.White
+        Me.Label12.Location = New System.Drawing.Point(600, 8)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(328, 23)
+        Me.Label12.TabIndex = 594
+        Me.Label12.Text = "Usuario"
+        Me.Label12.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label1
+        '
+        Me.Label1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.Location = New System.Drawing.Point(658, 512)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(168, 23)
+        Me.Label1.TabIndex = 596
+        Me.Label1.Text = "Importe Donaciones"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox2
+        '
+        Me.TextBox2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox2.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox2.Location = New System.Drawing.Point(160, 144)
+        Me.TextBox2.Name = "TextBox2"
+        Me.TextBox2.Size = New System.Drawing.Size(104, 20)
+        Me.TextBox2.TabIndex = 597
+        Me.TextBox2.Text = "TEXTBOX2"
+        '
+        'Label9
+        '
+        Me.Label9.BackColor = System.Drawing.Color.Transparent
+        Me.Label9.Location = New System.Drawing.Point(-24, 120)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(176, 23)
+        Me.Label9.TabIndex = 598
+        Me.Label9.Text = "cliente"
+        Me.Label9.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label14
+        '
+        Me.Label14.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label14.BackColor = System.Drawing.Color.Transparent
+        Me.Label14.Location = New System.Drawing.Point(658, 480)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(168, 23)
+        Me.Label14.TabIndex = 599
+        Me.Label14.Text = "Importe Servicio"
+        Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox5
+        '
+        Me.TextBox5.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox5.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox5.Location = New System.Drawing.Point(104, 208)
+        Me.TextBox5.MaxLength = 25
+        Me.TextBox5.Name = "TextBox5"
+        Me.TextBox5.Size = New System.Drawing.Size(744, 20)
+        Me.TextBox5.TabIndex = 600
+        Me.TextBox5.Text = "TEXTBOX5"
+        '
+        'Label10
+        '
+        Me.Label10.BackColor = System.Drawing.Color.Transparent
+        Me.Label10.Location = New System.Drawing.Point(280, 168)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(448, 23)
+        Me.Label10.TabIndex = 601
+        Me.Label10.Text = "Label10"
+        Me.Label10.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TextBox8
+        '
+        Me.TextBox8.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox8.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox8.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox8.Location = New System.Drawing.Point(832, 64)
+        Me.TextBox8.MaxLength = 5
+        Me.TextBox8.Name = "TextBox8"
+        Me.TextBox8.ReadOnly = True
+        Me.TextBox8.TabIndex = 602
+        Me.TextBox8.Text = "TEXTBOX8"
+        '
+        'Label11
+        '
+        Me.Label11.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label11.BackColor = System.Drawing.Color.Transparent
+        Me.Label11.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label11.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label11.Location = New System.Drawing.Point(696, 64)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(128, 23)
+        Me.Label11.TabIndex = 603
+        Me.Label11.Text = "Facturado en:"
+        Me.Label11.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox11
+        '
+        Me.TextBox11.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox11.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox11.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox11.Location = New System.Drawing.Point(88, 480)
+        Me.TextBox11.MaxLength = 0
+        Me.TextBox11.Multiline = True
+        Me.TextBox11.Name = "TextBox11"
+        Me.TextBox11.Size = New System.Drawing.Size(568, 80)
+        Me.TextBox11.TabIndex = 604
+        Me.TextBox11.Text = "TEXTBOX11"
+        '
+        'Label15
+        '
+        Me.Label15.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label15.BackColor = System.Drawing.Color.Transparent
+        Me.Label15.Location = New System.Drawing.Point(16, 480)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(72, 23)
+        Me.Label15.TabIndex = 605
+        Me.Label15.Text = "observacion"
+        Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TextBox12
+        '
+        Me.TextBox12.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox12.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox12.Location = New System.Drawing.Point(336, 96)
+        Me.TextBox12.MaxLength = 30
+        Me.TextBox12.Name = "TextBox12"
+        Me.TextBox12.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox12.TabIndex = 606
+        Me.TextBox12.Text = "TEXTBOX12"
+        '
+        'Label16
+        '
+        Me.Label16.BackColor = System.Drawing.Color.Transparent
+        Me.Label16.Location = New System.Drawing.Point(280, 96)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(56, 23)
+        Me.Label16.TabIndex = 608
+        Me.Label16.Text = "vendedor"
+        Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label17
+        '
+        Me.Label17.BackColor = System.Drawing.Color.Transparent
+        Me.Label17.Location = New System.Drawing.Point(432, 96)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(288, 23)
+        Me.Label17.TabIndex = 607
+        Me.Label17.Text = "Label17"
+        Me.Label17.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TextBox13
+        '
+        Me.TextBox13.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox13.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox13.Location = New System.Drawing.Point(728, 32)
+        Me.TextBox13.Name = "TextBox13"
+        Me.TextBox13.TabIndex = 609
+        Me.TextBox13.Text = "TEXTBOX13"
+        Me.TextBox13.Visible = False
+        '
+        'TxtMoneda1
+        '
+        Me.TxtMoneda1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda1.Location = New System.Drawing.Point(664, 96)
+        Me.TxtMoneda1.Name = "TxtMoneda1"
+        Me.TxtMoneda1.Size = New System.Drawing.Size(144, 20)
+        Me.TxtMoneda1.TabIndex = 610
+        Me.TxtMoneda1.Text = "TxtMoneda1"
+        Me.TxtMoneda1.TxtMonedaBase = "0"
+        Me.TxtMoneda1.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda5
+        '
+        Me.TxtMoneda5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda5.Location = New System.Drawing.Point(664, 120)
+        Me.TxtMoneda5.Name = "TxtMoneda5"
+        Me.TxtMoneda5.Size = New System.Drawing.Size(144, 20)
+        Me.TxtMoneda5.TabIndex = 611
+        Me.TxtMoneda5.Text = "TxtMoneda5"
+        Me.TxtMoneda5.TxtMonedaBase = "0"
+        Me.TxtMoneda5.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda7
+        '
+        Me.TxtMoneda7.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda7.Location = New System.Drawing.Point(664, 144)
+        Me.TxtMoneda7.Name = "TxtMoneda7"
+        Me.TxtMoneda7.Size = New System.Drawing.Size(144, 20)
+        Me.TxtMoneda7.TabIndex = 612
+        Me.TxtMoneda7.Text = "TxtMoneda7"
+        Me.TxtMoneda7.TxtMonedaBase = "0"
+        Me.TxtMoneda7.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda8
+        '
+        Me.TxtMoneda8.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda8.Location = New System.Drawing.Point(664, 168)
+        Me.TxtMoneda8.Name = "TxtMoneda8"
+        Me.TxtMoneda8.Size = New System.Drawing.Size(144, 20)
+        Me.TxtMoneda8.TabIndex = 613
+        Me.TxtMoneda8.Text = "TxtMoneda8"
+        Me.TxtMoneda8.TxtMonedaBase = "0"
+        Me.TxtMoneda8.TxtMonedaDecimales = Nothing
+        '
+        'Label19
+        '
+        Me.Label19.BackColor = System.Drawing.Color.Transparent
+        Me.Label19.Location = New System.Drawing.Point(576, 96)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Size = New System.Drawing.Size(88, 20)
+        Me.Label19.TabIndex = 614
+        Me.Label19.Text = "Total Ayuda"
+        Me.Label19.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label21
+        '
+        Me.Label21.BackColor = System.Drawing.Color.Transparent
+        Me.Label21.Location = New System.Drawing.Point(576, 120)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(88, 20)
+        Me.Label21.TabIndex = 615
+        Me.Label21.Text = "Total Disponible"
+        Me.Label21.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label22
+        '
+        Me.Label22.BackColor = System.Drawing.Color.Transparent
+        Me.Label22.Location = New System.Drawing.Point(576, 144)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(88, 20)
+        Me.Label22.TabIndex = 616
+        Me.Label22.Text = "Total Asignado"
+        Me.Label22.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label23
+        '
+        Me.Label23.BackColor = System.Drawing.Color.Transparent
+        Me.Label23.Location = New System.Drawing.Point(576, 168)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Size = New System.Drawing.Size(88, 20)
+        Me.Label23.TabIndex = 617
+        Me.Label23.Text = "Total Utilizado"
+        Me.Label23.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'ApoyoSocialVale
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(1018, 576)
+        Me.Controls.Add(Me.Label23)
+        Me.Controls.Add(Me.Label22)
+        Me.Controls.Add(Me.Label21)
+        Me.Controls.Add(Me.Label19)
+        Me.Controls.Add(Me.TxtMoneda8)
+        Me.Controls.Add(Me.TxtMoneda7)
+        Me.Controls.Add(Me.TxtMoneda5)
+        Me.Controls.Add(Me.TxtMoneda1)
+        Me.Controls.Add(Me.TextBox13)
+        Me.Controls.Add(Me.TextBox12)
+        Me.Controls.Add(Me.WinPopup1)
+        Me.Controls.Add(Me.Label16)
+        Me.Controls.Add(Me.Label17)
+        Me.Controls.Add(Me.Panel2)
+        Me.Controls.Add(Me.Label15)
+        Me.Controls.Add(Me.TextBox11)
+        Me.Controls.Add(Me.TextBox8)
+        Me.Controls.Add(Me.TxtMoneda3)
+        Me.Controls.Add(Me.TextBox5)
+        Me.Controls.Add(Me.TextBox2)
+        Me.Controls.Add(Me.TextBox9)
+        Me.Controls.Add(Me.Fecha1)
+        Me.Controls.Add(Me.TxtMoneda4)
+        Me.Controls.Add(Me.TextBox10)
+        Me.Controls.Add(Me.TextBox3)
+        Me.Controls.Add(Me.txtNumSucursal)
+        Me.Controls.Add(Me.TextBox7)
+        Me.Controls.Add(Me.TextBox6)
+        Me.Controls.Add(Me.TxtMoneda18)
+        Me.Controls.Add(Me.TxtMoneda15)
+        Me.Controls.Add(Me.TextBox1)
+        Me.Controls.Add(Me.TxtMoneda2)
+        Me.Controls.Add(Me.Textbox4)
+        Me.Controls.Add(Me.TxtMoneda6)
+        Me.Controls.Add(Me.TxtMoneda12)
+        Me.Controls.Add(Me.TxtMoneda19)
+        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.Label11)
+        Me.Controls.Add(Me.Label10)
+        Me.Controls.Add(Me.Label9)
+        Me.Controls.Add(Me.Label12)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.TopLeftColor)
+        Me.Controls.Add(Me.BottomRightColor)
+        Me.Controls.Add(Me.Borrar1)
+        Me.Controls.Add(Me.Label20)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label29)
+        Me.Controls.Add(Me.Label28)
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.Label13)
+        Me.Controls.Add(Me.Volcar1)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Volcar2)
+        Me.Controls.Add(Me.Borrar2)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.lblDescripSucursal)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.dgDetalle)
+        Me.Controls.Add(Me.Label14)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.Label18)
+        Me.Controls.Add(Me.txtFocus)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
+        Me.Name = "ApoyoSocialVale"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Ayuda Social"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        Me.Panel2.ResumeLayout(False)
+        CType(Me.dgDetalle, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class
+End Namespace

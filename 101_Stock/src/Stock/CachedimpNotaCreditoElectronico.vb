@@ -1,0 +1,60 @@
+Imports CrystalDecisions.CrystalReports.Engine
+Imports CrystalDecisions.ReportSource
+Imports CrystalDecisions.Shared
+Imports System.ComponentModel
+
+Namespace stock
+    ''' <summary>
+    ''' Toolbox component that serves the impNotaCreditoElectronico layout to the Crystal Reports
+    ''' cache.
+    ''' </summary>
+    <ToolboxBitmapAttribute(GetType(ExportOptions), "report.bmp")> _
+    Public Class CachedimpNotaCreditoElectronico
+        Inherits Component
+        Implements ICachedReport
+
+        Public Sub New()
+        End Sub
+
+        Public Overridable Function CreateReport() As ReportDocument Implements CrystalDecisions.ReportSource.ICachedReport.CreateReport
+            ' A new report instance is built on every call.
+            Dim rpt As impNotaCreditoElectronico = New impNotaCreditoElectronico
+            ' The report takes this component's Site, which is Nothing outside a container.
+            rpt.Site = Me.Site
+            CreateReport = rpt
+        End Function
+
+        Public Overridable Property IsCacheable() As Boolean Implements CrystalDecisions.ReportSource.ICachedReport.IsCacheable
+            Get
+                ' The setter discards assignments, so this always reads True.
+                Return True
+            End Get
+            Set(ByVal value As Boolean)
+            End Set
+        End Property
+
+        Public Overridable Property ShareDBLogonInfo() As Boolean Implements CrystalDecisions.ReportSource.ICachedReport.ShareDBLogonInfo
+            Get
+                ' Database logon is never shared with other reports.
+                Return False
+            End Get
+            Set(ByVal value As Boolean)
+            End Set
+        End Property
+
+        Public Overridable Property CacheTimeOut() As TimeSpan Implements CrystalDecisions.ReportSource.ICachedReport.CacheTimeOut
+            Get
+                Return CachedReportConstants.DEFAULT_TIMEOUT
+            End Get
+            Set(ByVal value As TimeSpan)
+            End Set
+        End Property
+
+        Public Overridable Function GetCustomizedCacheKey(ByVal request As RequestContext) As String Implements CrystalDecisions.ReportSource.ICachedReport.GetCustomizedCacheKey
+            Dim key As String
+            ' Always Nothing, so no request-specific cache key is supplied.
+            key = Nothing
+            Return key
+        End Function
+    End Class
+End Namespace

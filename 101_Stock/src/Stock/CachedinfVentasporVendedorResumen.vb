@@ -1,0 +1,64 @@
+Option Strict On
+Option Explicit On
+
+Imports CrystalDecisions
+Imports CrystalDecisions.Shared
+Imports CrystalDecisions.CrystalReports
+Imports CrystalDecisions.CrystalReports.Engine
+Imports CrystalDecisions.ReportSource
+Imports System.ComponentModel
+
+Namespace stock
+<ToolboxBitmap(GetType(ExportOptions), "report.bmp")> _
+Public Class CachedinfVentasporVendedorResumen
+	Inherits System.ComponentModel.Component
+	Implements ICachedReport
+
+	Public Sub New()
+		MyBase.New
+	End Sub
+
+	Public Overridable Property IsCacheable() As Boolean Implements ICachedReport.IsCacheable
+	Get
+		Return True
+	End Get
+	Set
+	End Set
+	End Property
+
+	''' <summary>
+	''' Assignments are dropped, so logon info is never reported as shared, whatever a caller sets.
+	''' </summary>
+	Public Overridable Property ShareDBLogonInfo() As Boolean Implements ICachedReport.ShareDBLogonInfo
+	Get
+		Return False
+	End Get
+	Set
+	End Set
+	End Property
+
+	Public Overridable Property CacheTimeOut() As TimeSpan Implements ICachedReport.CacheTimeOut
+	Get
+		Return CachedReportConstants.DEFAULT_TIMEOUT
+	End Get
+	Set
+	End Set
+	End Property
+
+	Public Overridable Function CreateReport() As ReportDocument Implements ICachedReport.CreateReport
+		Dim rpt As infVentasporVendedorResumen = New infVentasporVendedorResumen
+		' Gives the new report the same Site as this component.
+		rpt.Site = Me.Site
+		Return rpt
+	End Function
+
+	''' <summary>
+	''' Never builds a key from the request; the result is always Nothing.
+	''' </summary>
+	Public Overridable Function GetCustomizedCacheKey(request As RequestContext) As String Implements ICachedReport.GetCustomizedCacheKey
+		Dim key As String = Nothing
+		Return key
+	End Function
+
+End Class
+End Namespace

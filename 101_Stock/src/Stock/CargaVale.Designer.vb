@@ -1,0 +1,978 @@
+Namespace Stock
+Partial Class CargaVale
+    Inherits System.Windows.Forms.Form
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents TopLeftColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents BottomRightColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cmdUltimo As System.Windows.Forms.Button
+    Friend WithEvents cmdSiguiente As System.Windows.Forms.Button
+    Friend WithEvents cmdAnterior As System.Windows.Forms.Button
+    Friend WithEvents cmdPrimero As System.Windows.Forms.Button
+    Friend WithEvents TextBox9 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Linea1 As System.Windows.Forms.Label
+    Friend WithEvents cmdGrilla As System.Windows.Forms.PictureBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Tool As System.Windows.Forms.ToolTip
+    Friend WithEvents cmdEliminar As System.Windows.Forms.Button
+    Friend WithEvents cmdbuscar As System.Windows.Forms.Button
+    Friend WithEvents cmdNuevoPre As System.Windows.Forms.PictureBox
+    Friend WithEvents cmdGrabarPre As System.Windows.Forms.PictureBox
+    Friend WithEvents cmdEliminarPre As System.Windows.Forms.PictureBox
+    Friend WithEvents dGPrecio As System.Windows.Forms.DataGrid
+    Friend WithEvents TxtMoneda1 As TxtMoneda.TxtMoneda
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda2 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda3 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Fecha2 As Fecha.Fecha
+    Friend WithEvents Fecha1 As Fecha.Fecha
+    Friend WithEvents TxtMoneda4 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda5 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda6 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda7 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda8 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda9 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda10 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents cmdAgregar As System.Windows.Forms.Button
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(CargaVale))
+        Me.TextBox1 = New System.Windows.Forms.TextBox()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.TopLeftColor = New LaMarvin.Windows.Forms.ColorPicker()
+        Me.BottomRightColor = New LaMarvin.Windows.Forms.ColorPicker()
+        Me.cmdUltimo = New System.Windows.Forms.Button()
+        Me.cmdSiguiente = New System.Windows.Forms.Button()
+        Me.cmdAnterior = New System.Windows.Forms.Button()
+        Me.cmdPrimero = New System.Windows.Forms.Button()
+        Me.TextBox9 = New System.Windows.Forms.TextBox()
+        Me.TextBox5 = New System.Windows.Forms.TextBox()
+        Me.TextBox6 = New System.Windows.Forms.TextBox()
+        Me.TextBox7 = New System.Windows.Forms.TextBox()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.Label11 = New System.Windows.Forms.Label()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.Linea1 = New System.Windows.Forms.Label()
+        Me.dGPrecio = New System.Windows.Forms.DataGrid()
+        Me.cmdGrilla = New System.Windows.Forms.PictureBox()
+        Me.cmdNuevoPre = New System.Windows.Forms.PictureBox()
+        Me.cmdGrabarPre = New System.Windows.Forms.PictureBox()
+        Me.cmdEliminarPre = New System.Windows.Forms.PictureBox()
+        Me.Label14 = New System.Windows.Forms.Label()
+        Me.Label12 = New System.Windows.Forms.Label()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.Label13 = New System.Windows.Forms.Label()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.Tool = New System.Windows.Forms.ToolTip(Me.components)
+        Me.cmdEliminar = New System.Windows.Forms.Button()
+        Me.cmdbuscar = New System.Windows.Forms.Button()
+        Me.TxtMoneda1 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TextBox2 = New System.Windows.Forms.TextBox()
+        Me.Label15 = New System.Windows.Forms.Label()
+        Me.TxtMoneda2 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda3 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label16 = New System.Windows.Forms.Label()
+        Me.Label17 = New System.Windows.Forms.Label()
+        Me.Label18 = New System.Windows.Forms.Label()
+        Me.TextBox3 = New System.Windows.Forms.TextBox()
+        Me.Label19 = New System.Windows.Forms.Label()
+        Me.Label20 = New System.Windows.Forms.Label()
+        Me.Fecha2 = New Fecha.Fecha()
+        Me.Fecha1 = New Fecha.Fecha()
+        Me.TxtMoneda4 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label21 = New System.Windows.Forms.Label()
+        Me.TxtMoneda5 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label22 = New System.Windows.Forms.Label()
+        Me.TxtMoneda6 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label23 = New System.Windows.Forms.Label()
+        Me.TxtMoneda7 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda8 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda9 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label24 = New System.Windows.Forms.Label()
+        Me.Label25 = New System.Windows.Forms.Label()
+        Me.Label26 = New System.Windows.Forms.Label()
+        Me.TxtMoneda10 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label27 = New System.Windows.Forms.Label()
+        Me.cmdAgregar = New System.Windows.Forms.Button()
+        Me.Label28 = New System.Windows.Forms.Label()
+        CType(Me.dGPrecio, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cmdGrilla, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cmdNuevoPre, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cmdGrabarPre, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cmdEliminarPre, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'TextBox1
+        '
+        Me.TextBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox1.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TextBox1.Location = New System.Drawing.Point(200, 112)
+        Me.TextBox1.MaxLength = 25
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(100, 20)
+        Me.TextBox1.TabIndex = 3
+        Me.TextBox1.Text = "TEXTBOX1"
+        '
+        'Label1
+        '
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label1.Location = New System.Drawing.Point(56, 112)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(136, 23)
+        Me.Label1.TabIndex = 119
+        Me.Label1.Text = "Label1"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label2
+        '
+        Me.Label2.BackColor = System.Drawing.Color.Transparent
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(304, 112)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(320, 23)
+        Me.Label2.TabIndex = 120
+        Me.Label2.Text = "Label2"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TopLeftColor
+        '
+        Me.TopLeftColor.Color = System.Drawing.SystemColors.Control
+        Me.TopLeftColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
+        Me.TopLeftColor.ForeColor = System.Drawing.Color.Cyan
+        Me.TopLeftColor.Location = New System.Drawing.Point(0, 0)
+        Me.TopLeftColor.Name = "TopLeftColor"
+        Me.TopLeftColor.Size = New System.Drawing.Size(12, 12)
+        Me.TopLeftColor.TabIndex = 18
+        Me.TopLeftColor.Text = "ColorPicker1"
+        Me.TopLeftColor.TextDisplayed = False
+        '
+        'BottomRightColor
+        '
+        Me.BottomRightColor.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.BottomRightColor.Color = System.Drawing.SystemColors.Control
+        Me.BottomRightColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
+        Me.BottomRightColor.ForeColor = System.Drawing.Color.Cyan
+        Me.BottomRightColor.Location = New System.Drawing.Point(862, 417)
+        Me.BottomRightColor.Name = "BottomRightColor"
+        Me.BottomRightColor.Size = New System.Drawing.Size(12, 12)
+        Me.BottomRightColor.TabIndex = 17
+        Me.BottomRightColor.Text = "ColorPicker1"
+        Me.BottomRightColor.TextDisplayed = False
+        '
+        'cmdUltimo
+        '
+        Me.cmdUltimo.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdUltimo.BackColor = System.Drawing.Color.Transparent
+        Me.cmdUltimo.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdUltimo.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdUltimo.Location = New System.Drawing.Point(760, 80)
+        Me.cmdUltimo.Name = "cmdUltimo"
+        Me.cmdUltimo.Size = New System.Drawing.Size(96, 23)
+        Me.cmdUltimo.TabIndex = 13
+        Me.cmdUltimo.Text = "&Ultimo"
+        Me.cmdUltimo.UseVisualStyleBackColor = False
+        '
+        'cmdSiguiente
+        '
+        Me.cmdSiguiente.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdSiguiente.BackColor = System.Drawing.Color.Transparent
+        Me.cmdSiguiente.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdSiguiente.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdSiguiente.Location = New System.Drawing.Point(760, 56)
+        Me.cmdSiguiente.Name = "cmdSiguiente"
+        Me.cmdSiguiente.Size = New System.Drawing.Size(96, 23)
+        Me.cmdSiguiente.TabIndex = 12
+        Me.cmdSiguiente.Text = "&Siguiente"
+        Me.cmdSiguiente.UseVisualStyleBackColor = False
+        '
+        'cmdAnterior
+        '
+        Me.cmdAnterior.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdAnterior.BackColor = System.Drawing.Color.Transparent
+        Me.cmdAnterior.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdAnterior.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdAnterior.Location = New System.Drawing.Point(760, 32)
+        Me.cmdAnterior.Name = "cmdAnterior"
+        Me.cmdAnterior.Size = New System.Drawing.Size(96, 23)
+        Me.cmdAnterior.TabIndex = 11
+        Me.cmdAnterior.Text = "&Anterior"
+        Me.cmdAnterior.UseVisualStyleBackColor = False
+        '
+        'cmdPrimero
+        '
+        Me.cmdPrimero.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdPrimero.BackColor = System.Drawing.Color.Transparent
+        Me.cmdPrimero.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdPrimero.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdPrimero.Location = New System.Drawing.Point(760, 8)
+        Me.cmdPrimero.Name = "cmdPrimero"
+        Me.cmdPrimero.Size = New System.Drawing.Size(96, 23)
+        Me.cmdPrimero.TabIndex = 10
+        Me.cmdPrimero.Text = "&Primero"
+        Me.cmdPrimero.UseVisualStyleBackColor = False
+        '
+        'TextBox9
+        '
+        Me.TextBox9.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox9.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox9.Location = New System.Drawing.Point(576, 184)
+        Me.TextBox9.MaxLength = 5
+        Me.TextBox9.Name = "TextBox9"
+        Me.TextBox9.ReadOnly = True
+        Me.TextBox9.Size = New System.Drawing.Size(100, 20)
+        Me.TextBox9.TabIndex = 6
+        Me.TextBox9.Text = "TEXTBOX9"
+        Me.TextBox9.Visible = False
+        '
+        'TextBox5
+        '
+        Me.TextBox5.AllowDrop = True
+        Me.TextBox5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox5.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox5.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TextBox5.Location = New System.Drawing.Point(200, 56)
+        Me.TextBox5.MaxLength = 10
+        Me.TextBox5.Name = "TextBox5"
+        Me.TextBox5.Size = New System.Drawing.Size(328, 26)
+        Me.TextBox5.TabIndex = 4
+        Me.TextBox5.Text = "TEXTBOX5"
+        '
+        'TextBox6
+        '
+        Me.TextBox6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox6.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox6.Location = New System.Drawing.Point(200, 144)
+        Me.TextBox6.MaxLength = 5
+        Me.TextBox6.Name = "TextBox6"
+        Me.TextBox6.Size = New System.Drawing.Size(100, 20)
+        Me.TextBox6.TabIndex = 5
+        Me.TextBox6.Text = "TEXTBOX6"
+        '
+        'TextBox7
+        '
+        Me.TextBox7.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox7.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox7.Location = New System.Drawing.Point(576, 208)
+        Me.TextBox7.MaxLength = 5
+        Me.TextBox7.Name = "TextBox7"
+        Me.TextBox7.Size = New System.Drawing.Size(100, 20)
+        Me.TextBox7.TabIndex = 7
+        Me.TextBox7.Text = "TEXTBOX7"
+        Me.TextBox7.Visible = False
+        '
+        'Label10
+        '
+        Me.Label10.BackColor = System.Drawing.Color.Transparent
+        Me.Label10.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label10.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label10.Location = New System.Drawing.Point(56, 216)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(136, 23)
+        Me.Label10.TabIndex = 23
+        Me.Label10.Text = "Label10"
+        Me.Label10.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label11
+        '
+        Me.Label11.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label11.BackColor = System.Drawing.Color.DarkSeaGreen
+        Me.Label11.Location = New System.Drawing.Point(15, 136)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(840, 3)
+        Me.Label11.TabIndex = 16
+        '
+        'Label8
+        '
+        Me.Label8.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label8.BackColor = System.Drawing.Color.DarkSeaGreen
+        Me.Label8.Location = New System.Drawing.Point(856, 136)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(3, 270)
+        Me.Label8.TabIndex = 515
+        '
+        'Linea1
+        '
+        Me.Linea1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Linea1.BackColor = System.Drawing.Color.DarkSeaGreen
+        Me.Linea1.Location = New System.Drawing.Point(15, 136)
+        Me.Linea1.Name = "Linea1"
+        Me.Linea1.Size = New System.Drawing.Size(3, 270)
+        Me.Linea1.TabIndex = 514
+        '
+        'dGPrecio
+        '
+        Me.dGPrecio.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dGPrecio.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.dGPrecio.CaptionBackColor = System.Drawing.Color.DarkSeaGreen
+        Me.dGPrecio.DataMember = ""
+        Me.dGPrecio.FlatMode = True
+        Me.dGPrecio.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.dGPrecio.Location = New System.Drawing.Point(23, 240)
+        Me.dGPrecio.Name = "dGPrecio"
+        Me.dGPrecio.Size = New System.Drawing.Size(827, 176)
+        Me.dGPrecio.TabIndex = 15
+        '
+        'cmdGrilla
+        '
+        Me.cmdGrilla.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdGrilla.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.cmdGrilla.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.cmdGrilla.Image = CType(resources.GetObject("cmdGrilla.Image"), System.Drawing.Image)
+        Me.cmdGrilla.Location = New System.Drawing.Point(751, 144)
+        Me.cmdGrilla.Name = "cmdGrilla"
+        Me.cmdGrilla.Size = New System.Drawing.Size(25, 25)
+        Me.cmdGrilla.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.cmdGrilla.TabIndex = 508
+        Me.cmdGrilla.TabStop = False
+        '
+        'cmdNuevoPre
+        '
+        Me.cmdNuevoPre.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdNuevoPre.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.cmdNuevoPre.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.cmdNuevoPre.Image = CType(resources.GetObject("cmdNuevoPre.Image"), System.Drawing.Image)
+        Me.cmdNuevoPre.Location = New System.Drawing.Point(775, 144)
+        Me.cmdNuevoPre.Name = "cmdNuevoPre"
+        Me.cmdNuevoPre.Size = New System.Drawing.Size(25, 25)
+        Me.cmdNuevoPre.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.cmdNuevoPre.TabIndex = 509
+        Me.cmdNuevoPre.TabStop = False
+        '
+        'cmdGrabarPre
+        '
+        Me.cmdGrabarPre.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdGrabarPre.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.cmdGrabarPre.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.cmdGrabarPre.Image = CType(resources.GetObject("cmdGrabarPre.Image"), System.Drawing.Image)
+        Me.cmdGrabarPre.Location = New System.Drawing.Point(799, 144)
+        Me.cmdGrabarPre.Name = "cmdGrabarPre"
+        Me.cmdGrabarPre.Size = New System.Drawing.Size(25, 25)
+        Me.cmdGrabarPre.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.cmdGrabarPre.TabIndex = 510
+        Me.cmdGrabarPre.TabStop = False
+        '
+        'cmdEliminarPre
+        '
+        Me.cmdEliminarPre.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdEliminarPre.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.cmdEliminarPre.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.cmdEliminarPre.Image = CType(resources.GetObject("cmdEliminarPre.Image"), System.Drawing.Image)
+        Me.cmdEliminarPre.Location = New System.Drawing.Point(823, 144)
+        Me.cmdEliminarPre.Name = "cmdEliminarPre"
+        Me.cmdEliminarPre.Size = New System.Drawing.Size(25, 25)
+        Me.cmdEliminarPre.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.cmdEliminarPre.TabIndex = 511
+        Me.cmdEliminarPre.TabStop = False
+        '
+        'Label14
+        '
+        Me.Label14.BackColor = System.Drawing.Color.Transparent
+        Me.Label14.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label14.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label14.Location = New System.Drawing.Point(56, 168)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(136, 23)
+        Me.Label14.TabIndex = 21
+        Me.Label14.Text = "Label14"
+        Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label12
+        '
+        Me.Label12.BackColor = System.Drawing.Color.Transparent
+        Me.Label12.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label12.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label12.Location = New System.Drawing.Point(56, 192)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(136, 23)
+        Me.Label12.TabIndex = 22
+        Me.Label12.Text = "Label12"
+        Me.Label12.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label6
+        '
+        Me.Label6.BackColor = System.Drawing.Color.Transparent
+        Me.Label6.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label6.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label6.Location = New System.Drawing.Point(40, 56)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(160, 20)
+        Me.Label6.TabIndex = 19
+        Me.Label6.Text = "Label6"
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label7
+        '
+        Me.Label7.BackColor = System.Drawing.Color.Transparent
+        Me.Label7.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label7.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label7.Location = New System.Drawing.Point(56, 144)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(136, 23)
+        Me.Label7.TabIndex = 20
+        Me.Label7.Text = "Label7"
+        Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label9
+        '
+        Me.Label9.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label9.BackColor = System.Drawing.Color.DarkSeaGreen
+        Me.Label9.Location = New System.Drawing.Point(16, 408)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(840, 3)
+        Me.Label9.TabIndex = 522
+        '
+        'Label13
+        '
+        Me.Label13.BackColor = System.Drawing.Color.Transparent
+        Me.Label13.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label13.Location = New System.Drawing.Point(32, 80)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(592, 23)
+        Me.Label13.TabIndex = 523
+        Me.Label13.Text = "Label13"
+        Me.Label13.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label3
+        '
+        Me.Label3.BackColor = System.Drawing.Color.Transparent
+        Me.Label3.Location = New System.Drawing.Point(304, 144)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(312, 23)
+        Me.Label3.TabIndex = 524
+        Me.Label3.Text = "Label3"
+        Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label4
+        '
+        Me.Label4.BackColor = System.Drawing.Color.Transparent
+        Me.Label4.Location = New System.Drawing.Point(680, 184)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(40, 23)
+        Me.Label4.TabIndex = 525
+        Me.Label4.Text = "Label4"
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Label4.Visible = False
+        '
+        'Label5
+        '
+        Me.Label5.BackColor = System.Drawing.Color.Transparent
+        Me.Label5.Location = New System.Drawing.Point(680, 208)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(40, 23)
+        Me.Label5.TabIndex = 526
+        Me.Label5.Text = "Label5"
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Label5.Visible = False
+        '
+        'cmdEliminar
+        '
+        Me.cmdEliminar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdEliminar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdEliminar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdEliminar.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdEliminar.Location = New System.Drawing.Point(664, 8)
+        Me.cmdEliminar.Name = "cmdEliminar"
+        Me.cmdEliminar.Size = New System.Drawing.Size(96, 23)
+        Me.cmdEliminar.TabIndex = 9
+        Me.cmdEliminar.Text = "Eliminar"
+        Me.cmdEliminar.UseVisualStyleBackColor = False
+        Me.cmdEliminar.Visible = False
+        '
+        'cmdbuscar
+        '
+        Me.cmdbuscar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdbuscar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdbuscar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdbuscar.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdbuscar.Location = New System.Drawing.Point(760, 104)
+        Me.cmdbuscar.Name = "cmdbuscar"
+        Me.cmdbuscar.Size = New System.Drawing.Size(96, 23)
+        Me.cmdbuscar.TabIndex = 14
+        Me.cmdbuscar.Text = "Buscar"
+        Me.cmdbuscar.UseVisualStyleBackColor = False
+        '
+        'TxtMoneda1
+        '
+        Me.TxtMoneda1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda1.Location = New System.Drawing.Point(200, 216)
+        Me.TxtMoneda1.Name = "TxtMoneda1"
+        Me.TxtMoneda1.Size = New System.Drawing.Size(100, 20)
+        Me.TxtMoneda1.TabIndex = 8
+        Me.TxtMoneda1.Text = "TxtMoneda1"
+        Me.TxtMoneda1.TxtMonedaBase = "0"
+        Me.TxtMoneda1.TxtMonedaDecimales = Nothing
+        '
+        'TextBox2
+        '
+        Me.TextBox2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox2.Location = New System.Drawing.Point(200, 272)
+        Me.TextBox2.Name = "TextBox2"
+        Me.TextBox2.Size = New System.Drawing.Size(100, 20)
+        Me.TextBox2.TabIndex = 27
+        Me.TextBox2.Text = "TextBox2"
+        Me.TextBox2.Visible = False
+        '
+        'Label15
+        '
+        Me.Label15.BackColor = System.Drawing.Color.Transparent
+        Me.Label15.Location = New System.Drawing.Point(48, 272)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(144, 23)
+        Me.Label15.TabIndex = 24
+        Me.Label15.Text = "Label15"
+        Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label15.Visible = False
+        '
+        'TxtMoneda2
+        '
+        Me.TxtMoneda2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda2.Location = New System.Drawing.Point(200, 296)
+        Me.TxtMoneda2.Name = "TxtMoneda2"
+        Me.TxtMoneda2.Size = New System.Drawing.Size(100, 20)
+        Me.TxtMoneda2.TabIndex = 28
+        Me.TxtMoneda2.Text = "TxtMoneda2"
+        Me.TxtMoneda2.TxtMonedaBase = "0"
+        Me.TxtMoneda2.TxtMonedaDecimales = "2"
+        Me.TxtMoneda2.Visible = False
+        '
+        'TxtMoneda3
+        '
+        Me.TxtMoneda3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda3.Location = New System.Drawing.Point(200, 320)
+        Me.TxtMoneda3.Name = "TxtMoneda3"
+        Me.TxtMoneda3.Size = New System.Drawing.Size(100, 20)
+        Me.TxtMoneda3.TabIndex = 29
+        Me.TxtMoneda3.Text = "TxtMoneda3"
+        Me.TxtMoneda3.TxtMonedaBase = "0"
+        Me.TxtMoneda3.TxtMonedaDecimales = "2"
+        Me.TxtMoneda3.Visible = False
+        '
+        'Label16
+        '
+        Me.Label16.BackColor = System.Drawing.Color.Transparent
+        Me.Label16.Location = New System.Drawing.Point(56, 296)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(136, 23)
+        Me.Label16.TabIndex = 25
+        Me.Label16.Text = "Label16"
+        Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label16.Visible = False
+        '
+        'Label17
+        '
+        Me.Label17.BackColor = System.Drawing.Color.Transparent
+        Me.Label17.Location = New System.Drawing.Point(48, 320)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(144, 23)
+        Me.Label17.TabIndex = 26
+        Me.Label17.Text = "Label17"
+        Me.Label17.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label17.Visible = False
+        '
+        'Label18
+        '
+        Me.Label18.BackColor = System.Drawing.Color.Transparent
+        Me.Label18.Location = New System.Drawing.Point(304, 272)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(384, 23)
+        Me.Label18.TabIndex = 30
+        Me.Label18.Text = "Label18"
+        Me.Label18.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Label18.Visible = False
+        '
+        'TextBox3
+        '
+        Me.TextBox3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox3.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox3.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TextBox3.Location = New System.Drawing.Point(200, 16)
+        Me.TextBox3.MaxLength = 25
+        Me.TextBox3.Name = "TextBox3"
+        Me.TextBox3.Size = New System.Drawing.Size(96, 26)
+        Me.TextBox3.TabIndex = 527
+        Me.TextBox3.Text = "TEXTBOX3"
+        '
+        'Label19
+        '
+        Me.Label19.BackColor = System.Drawing.Color.Transparent
+        Me.Label19.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label19.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label19.Location = New System.Drawing.Point(32, 16)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Size = New System.Drawing.Size(160, 20)
+        Me.Label19.TabIndex = 528
+        Me.Label19.Text = "Label19"
+        Me.Label19.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label20
+        '
+        Me.Label20.BackColor = System.Drawing.Color.Transparent
+        Me.Label20.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label20.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label20.Location = New System.Drawing.Point(296, 16)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(368, 20)
+        Me.Label20.TabIndex = 529
+        Me.Label20.Text = "Label20"
+        Me.Label20.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Fecha2
+        '
+        Me.Fecha2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Fecha2.FechaDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.Fecha2.Location = New System.Drawing.Point(200, 192)
+        Me.Fecha2.MaxLength = 10
+        Me.Fecha2.Name = "Fecha2"
+        Me.Fecha2.Size = New System.Drawing.Size(100, 20)
+        Me.Fecha2.TabIndex = 608
+        Me.Fecha2.Text = "Fecha2"
+        '
+        'Fecha1
+        '
+        Me.Fecha1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Fecha1.FechaDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.Fecha1.Location = New System.Drawing.Point(200, 168)
+        Me.Fecha1.MaxLength = 10
+        Me.Fecha1.Name = "Fecha1"
+        Me.Fecha1.Size = New System.Drawing.Size(100, 20)
+        Me.Fecha1.TabIndex = 607
+        Me.Fecha1.Text = "Fecha1"
+        '
+        'TxtMoneda4
+        '
+        Me.TxtMoneda4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda4.Location = New System.Drawing.Point(480, 168)
+        Me.TxtMoneda4.Name = "TxtMoneda4"
+        Me.TxtMoneda4.ReadOnly = True
+        Me.TxtMoneda4.Size = New System.Drawing.Size(100, 20)
+        Me.TxtMoneda4.TabIndex = 609
+        Me.TxtMoneda4.Text = "TxtMoneda4"
+        Me.TxtMoneda4.TxtMonedaBase = "0"
+        Me.TxtMoneda4.TxtMonedaDecimales = Nothing
+        '
+        'Label21
+        '
+        Me.Label21.BackColor = System.Drawing.Color.Transparent
+        Me.Label21.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label21.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label21.Location = New System.Drawing.Point(336, 168)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(136, 23)
+        Me.Label21.TabIndex = 610
+        Me.Label21.Text = "Label21"
+        Me.Label21.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtMoneda5
+        '
+        Me.TxtMoneda5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda5.Location = New System.Drawing.Point(480, 192)
+        Me.TxtMoneda5.Name = "TxtMoneda5"
+        Me.TxtMoneda5.ReadOnly = True
+        Me.TxtMoneda5.Size = New System.Drawing.Size(100, 20)
+        Me.TxtMoneda5.TabIndex = 611
+        Me.TxtMoneda5.Text = "TxtMoneda5"
+        Me.TxtMoneda5.TxtMonedaBase = "0"
+        Me.TxtMoneda5.TxtMonedaDecimales = Nothing
+        '
+        'Label22
+        '
+        Me.Label22.BackColor = System.Drawing.Color.Transparent
+        Me.Label22.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label22.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label22.Location = New System.Drawing.Point(336, 192)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(136, 23)
+        Me.Label22.TabIndex = 612
+        Me.Label22.Text = "Label22"
+        Me.Label22.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtMoneda6
+        '
+        Me.TxtMoneda6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda6.Location = New System.Drawing.Point(480, 216)
+        Me.TxtMoneda6.Name = "TxtMoneda6"
+        Me.TxtMoneda6.ReadOnly = True
+        Me.TxtMoneda6.Size = New System.Drawing.Size(100, 20)
+        Me.TxtMoneda6.TabIndex = 613
+        Me.TxtMoneda6.Text = "TxtMoneda6"
+        Me.TxtMoneda6.TxtMonedaBase = "0"
+        Me.TxtMoneda6.TxtMonedaDecimales = Nothing
+        '
+        'Label23
+        '
+        Me.Label23.BackColor = System.Drawing.Color.Transparent
+        Me.Label23.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label23.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label23.Location = New System.Drawing.Point(336, 216)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Size = New System.Drawing.Size(136, 23)
+        Me.Label23.TabIndex = 614
+        Me.Label23.Text = "Label23"
+        Me.Label23.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtMoneda7
+        '
+        Me.TxtMoneda7.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda7.Location = New System.Drawing.Point(640, 56)
+        Me.TxtMoneda7.Name = "TxtMoneda7"
+        Me.TxtMoneda7.ReadOnly = True
+        Me.TxtMoneda7.Size = New System.Drawing.Size(100, 20)
+        Me.TxtMoneda7.TabIndex = 619
+        Me.TxtMoneda7.Text = "TxtMoneda7"
+        Me.TxtMoneda7.TxtMonedaBase = "0"
+        Me.TxtMoneda7.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda8
+        '
+        Me.TxtMoneda8.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda8.Location = New System.Drawing.Point(640, 80)
+        Me.TxtMoneda8.Name = "TxtMoneda8"
+        Me.TxtMoneda8.ReadOnly = True
+        Me.TxtMoneda8.Size = New System.Drawing.Size(100, 20)
+        Me.TxtMoneda8.TabIndex = 617
+        Me.TxtMoneda8.Text = "TxtMoneda8"
+        Me.TxtMoneda8.TxtMonedaBase = "0"
+        Me.TxtMoneda8.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda9
+        '
+        Me.TxtMoneda9.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda9.Location = New System.Drawing.Point(640, 104)
+        Me.TxtMoneda9.Name = "TxtMoneda9"
+        Me.TxtMoneda9.ReadOnly = True
+        Me.TxtMoneda9.Size = New System.Drawing.Size(100, 20)
+        Me.TxtMoneda9.TabIndex = 615
+        Me.TxtMoneda9.Text = "TxtMoneda9"
+        Me.TxtMoneda9.TxtMonedaBase = "0"
+        Me.TxtMoneda9.TxtMonedaDecimales = Nothing
+        '
+        'Label24
+        '
+        Me.Label24.BackColor = System.Drawing.Color.Transparent
+        Me.Label24.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label24.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label24.Location = New System.Drawing.Point(544, 56)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Size = New System.Drawing.Size(88, 23)
+        Me.Label24.TabIndex = 620
+        Me.Label24.Text = "Total Disponible"
+        Me.Label24.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label25
+        '
+        Me.Label25.BackColor = System.Drawing.Color.Transparent
+        Me.Label25.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label25.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label25.Location = New System.Drawing.Point(544, 80)
+        Me.Label25.Name = "Label25"
+        Me.Label25.Size = New System.Drawing.Size(88, 23)
+        Me.Label25.TabIndex = 618
+        Me.Label25.Text = "Total Asignado"
+        Me.Label25.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label26
+        '
+        Me.Label26.BackColor = System.Drawing.Color.Transparent
+        Me.Label26.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label26.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label26.Location = New System.Drawing.Point(544, 104)
+        Me.Label26.Name = "Label26"
+        Me.Label26.Size = New System.Drawing.Size(88, 23)
+        Me.Label26.TabIndex = 616
+        Me.Label26.Text = "Total Utilizado"
+        Me.Label26.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtMoneda10
+        '
+        Me.TxtMoneda10.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda10.Location = New System.Drawing.Point(640, 32)
+        Me.TxtMoneda10.Name = "TxtMoneda10"
+        Me.TxtMoneda10.ReadOnly = True
+        Me.TxtMoneda10.Size = New System.Drawing.Size(100, 20)
+        Me.TxtMoneda10.TabIndex = 621
+        Me.TxtMoneda10.Text = "TxtMoneda10"
+        Me.TxtMoneda10.TxtMonedaBase = "0"
+        Me.TxtMoneda10.TxtMonedaDecimales = Nothing
+        '
+        'Label27
+        '
+        Me.Label27.BackColor = System.Drawing.Color.Transparent
+        Me.Label27.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label27.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label27.Location = New System.Drawing.Point(544, 32)
+        Me.Label27.Name = "Label27"
+        Me.Label27.Size = New System.Drawing.Size(88, 23)
+        Me.Label27.TabIndex = 622
+        Me.Label27.Text = "Total "
+        Me.Label27.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'cmdAgregar
+        '
+        Me.cmdAgregar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdAgregar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdAgregar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdAgregar.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdAgregar.Location = New System.Drawing.Point(664, 32)
+        Me.cmdAgregar.Name = "cmdAgregar"
+        Me.cmdAgregar.Size = New System.Drawing.Size(96, 23)
+        Me.cmdAgregar.TabIndex = 623
+        Me.cmdAgregar.Text = "&Agregar"
+        Me.cmdAgregar.UseVisualStyleBackColor = False
+        '
+        'Label28
+        '
+        Me.Label28.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label28.BackColor = System.Drawing.Color.White
+        Me.Label28.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label28.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label28.Location = New System.Drawing.Point(432, 8)
+        Me.Label28.Name = "Label28"
+        Me.Label28.Size = New System.Drawing.Size(232, 32)
+        Me.Label28.TabIndex = 624
+        Me.Label28.Text = "Label28"
+        Me.Label28.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'CargaVale
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(872, 428)
+        Me.Controls.Add(Me.TxtMoneda10)
+        Me.Controls.Add(Me.Label28)
+        Me.Controls.Add(Me.cmdAgregar)
+        Me.Controls.Add(Me.TxtMoneda7)
+        Me.Controls.Add(Me.TxtMoneda8)
+        Me.Controls.Add(Me.TxtMoneda9)
+        Me.Controls.Add(Me.TxtMoneda6)
+        Me.Controls.Add(Me.TxtMoneda5)
+        Me.Controls.Add(Me.TxtMoneda4)
+        Me.Controls.Add(Me.Fecha2)
+        Me.Controls.Add(Me.Fecha1)
+        Me.Controls.Add(Me.TextBox3)
+        Me.Controls.Add(Me.TxtMoneda3)
+        Me.Controls.Add(Me.TxtMoneda2)
+        Me.Controls.Add(Me.TextBox2)
+        Me.Controls.Add(Me.TxtMoneda1)
+        Me.Controls.Add(Me.TextBox9)
+        Me.Controls.Add(Me.TextBox5)
+        Me.Controls.Add(Me.TextBox6)
+        Me.Controls.Add(Me.TextBox7)
+        Me.Controls.Add(Me.TextBox1)
+        Me.Controls.Add(Me.Label27)
+        Me.Controls.Add(Me.Label24)
+        Me.Controls.Add(Me.Label25)
+        Me.Controls.Add(Me.Label26)
+        Me.Controls.Add(Me.Label23)
+        Me.Controls.Add(Me.Label22)
+        Me.Controls.Add(Me.Label21)
+        Me.Controls.Add(Me.Label20)
+        Me.Controls.Add(Me.Label19)
+        Me.Controls.Add(Me.dGPrecio)
+        Me.Controls.Add(Me.Label18)
+        Me.Controls.Add(Me.Label17)
+        Me.Controls.Add(Me.Label16)
+        Me.Controls.Add(Me.Label15)
+        Me.Controls.Add(Me.cmdEliminar)
+        Me.Controls.Add(Me.cmdbuscar)
+        Me.Controls.Add(Me.Label9)
+        Me.Controls.Add(Me.Label11)
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.Linea1)
+        Me.Controls.Add(Me.cmdGrilla)
+        Me.Controls.Add(Me.cmdNuevoPre)
+        Me.Controls.Add(Me.cmdGrabarPre)
+        Me.Controls.Add(Me.cmdEliminarPre)
+        Me.Controls.Add(Me.Label14)
+        Me.Controls.Add(Me.Label12)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.cmdUltimo)
+        Me.Controls.Add(Me.cmdSiguiente)
+        Me.Controls.Add(Me.cmdAnterior)
+        Me.Controls.Add(Me.cmdPrimero)
+        Me.Controls.Add(Me.BottomRightColor)
+        Me.Controls.Add(Me.TopLeftColor)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label10)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Label13)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
+        Me.Name = "CargaVale"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Carga de Vales"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        CType(Me.dGPrecio, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cmdGrilla, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cmdNuevoPre, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cmdGrabarPre, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cmdEliminarPre, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+End Class
+End Namespace

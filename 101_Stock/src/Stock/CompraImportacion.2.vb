@@ -1,0 +1,3251 @@
+Namespace Stock
+Partial Public Class CompraImportacion
+    Inherits System.Windows.Forms.Form
+
+#Region " Código generado por el Diseñador de Windows Forms "
+
+    'NOTA: el Diseñador de Windows Forms requiere el siguiente procedimiento
+    'Puede modificarse utilizando el Diseñador de Windows Forms.  
+    'No lo modifique con el editor de código.
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(CompraImportacion))
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.TextBox1 = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.TextBox3 = New System.Windows.Forms.TextBox()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.TextBox6 = New System.Windows.Forms.TextBox()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.TextBox4 = New System.Windows.Forms.TextBox()
+        Me.TxtMoneda27 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda25 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Fecha1 = New Fecha.Fecha()
+        Me.TxtMoneda24 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label49 = New System.Windows.Forms.Label()
+        Me.TxtMoneda23 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label21 = New System.Windows.Forms.Label()
+        Me.TxtMoneda2 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda1 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda20 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label30 = New System.Windows.Forms.Label()
+        Me.Label31 = New System.Windows.Forms.Label()
+        Me.TextBox8 = New System.Windows.Forms.TextBox()
+        Me.TxtMoneda17 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label28 = New System.Windows.Forms.Label()
+        Me.TextBox7 = New System.Windows.Forms.TextBox()
+        Me.Label29 = New System.Windows.Forms.Label()
+        Me.TxtMoneda15 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda8 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda7 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda6 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda5 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda4 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda3 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label13 = New System.Windows.Forms.Label()
+        Me.Label12 = New System.Windows.Forms.Label()
+        Me.Label11 = New System.Windows.Forms.Label()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.TextBox10 = New System.Windows.Forms.TextBox()
+        Me.TextBox9 = New System.Windows.Forms.TextBox()
+        Me.TextBox2 = New System.Windows.Forms.TextBox()
+        Me.Volcar1 = New System.Windows.Forms.PictureBox()
+        Me.Label19 = New System.Windows.Forms.Label()
+        Me.Borrar2 = New System.Windows.Forms.PictureBox()
+        Me.Borrar1 = New System.Windows.Forms.PictureBox()
+        Me.dgDetalle = New System.Windows.Forms.DataGrid()
+        Me.txtFocus = New System.Windows.Forms.TextBox()
+        Me.Label20 = New System.Windows.Forms.Label()
+        Me.Label18 = New System.Windows.Forms.Label()
+        Me.Label17 = New System.Windows.Forms.Label()
+        Me.Label16 = New System.Windows.Forms.Label()
+        Me.Label15 = New System.Windows.Forms.Label()
+        Me.TxtMoneda12 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda11 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda10 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda9 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.cmdEliminar = New System.Windows.Forms.Button()
+        Me.cmdNuevo = New System.Windows.Forms.Button()
+        Me.cmdPrimero = New System.Windows.Forms.Button()
+        Me.cmdBuscar = New System.Windows.Forms.Button()
+        Me.cmdCancelar = New System.Windows.Forms.Button()
+        Me.cmdGrabar = New System.Windows.Forms.Button()
+        Me.cmdModificar = New System.Windows.Forms.Button()
+        Me.cmdUltimo = New System.Windows.Forms.Button()
+        Me.cmdSiguiente = New System.Windows.Forms.Button()
+        Me.cmdAnterior = New System.Windows.Forms.Button()
+        Me.pbActualizarOrdenCompra = New System.Windows.Forms.PictureBox()
+        Me.pbEliminarOrdenCompra = New System.Windows.Forms.PictureBox()
+        Me.pbEliminarGasto = New System.Windows.Forms.PictureBox()
+        Me.pbActualizarGasto = New System.Windows.Forms.PictureBox()
+        Me.pbEliminarPorcentaje = New System.Windows.Forms.PictureBox()
+        Me.pbActualizarPorcentaje = New System.Windows.Forms.PictureBox()
+        Me.Volcar2 = New System.Windows.Forms.PictureBox()
+        Me.pbActualizarProducto = New System.Windows.Forms.PictureBox()
+        Me.pbEliminarProducto = New System.Windows.Forms.PictureBox()
+        Me.cmdCargarProductos = New System.Windows.Forms.Button()
+        Me.cmdConsulta = New System.Windows.Forms.Button()
+        Me.TopLeftColor = New LaMarvin.Windows.Forms.ColorPicker()
+        Me.BottomRightColor = New LaMarvin.Windows.Forms.ColorPicker()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.Fecha2 = New Fecha.Fecha()
+        Me.TextBox25 = New System.Windows.Forms.TextBox()
+        Me.TxtMoneda16 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.NumericUpDown1 = New System.Windows.Forms.NumericUpDown()
+        Me.TxtMoneda14 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda13 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.btCancelar = New System.Windows.Forms.Button()
+        Me.btAceptar = New System.Windows.Forms.Button()
+        Me.Label26 = New System.Windows.Forms.Label()
+        Me.Label25 = New System.Windows.Forms.Label()
+        Me.Label24 = New System.Windows.Forms.Label()
+        Me.DgCuotas = New System.Windows.Forms.DataGrid()
+        Me.Label23 = New System.Windows.Forms.Label()
+        Me.Label22 = New System.Windows.Forms.Label()
+        Me.textfocus2 = New System.Windows.Forms.TextBox()
+        Me.Label27 = New System.Windows.Forms.Label()
+        Me.RadioButton1 = New System.Windows.Forms.RadioButton()
+        Me.GroupBox4 = New System.Windows.Forms.GroupBox()
+        Me.RadioButton2 = New System.Windows.Forms.RadioButton()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.Label32 = New System.Windows.Forms.Label()
+        Me.TextBox12 = New System.Windows.Forms.TextBox()
+        Me.TextBox11 = New System.Windows.Forms.TextBox()
+        Me.Label34 = New System.Windows.Forms.Label()
+        Me.Label35 = New System.Windows.Forms.Label()
+        Me.Label36 = New System.Windows.Forms.Label()
+        Me.Panel3 = New System.Windows.Forms.Panel()
+        Me.TextBox15 = New System.Windows.Forms.TextBox()
+        Me.Label40 = New System.Windows.Forms.Label()
+        Me.Label37 = New System.Windows.Forms.Label()
+        Me.TextBox14 = New System.Windows.Forms.TextBox()
+        Me.cmdCancelarOrden = New System.Windows.Forms.Button()
+        Me.cmdAceptarOrden = New System.Windows.Forms.Button()
+        Me.dgOrdenCompra = New System.Windows.Forms.DataGrid()
+        Me.Panel4 = New System.Windows.Forms.Panel()
+        Me.TxtMoneda40 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label82 = New System.Windows.Forms.Label()
+        Me.TextBox20 = New System.Windows.Forms.TextBox()
+        Me.Label80 = New System.Windows.Forms.Label()
+        Me.dgProductos = New System.Windows.Forms.DataGrid()
+        Me.TxtMoneda39 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.FlatCheckBox1 = New vbWindowsUI.FlatCheckBox()
+        Me.TxtMoneda21 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label44 = New System.Windows.Forms.Label()
+        Me.Label42 = New System.Windows.Forms.Label()
+        Me.TxtMoneda18 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TextBox17 = New System.Windows.Forms.TextBox()
+        Me.Label39 = New System.Windows.Forms.Label()
+        Me.TextBox16 = New System.Windows.Forms.TextBox()
+        Me.Label38 = New System.Windows.Forms.Label()
+        Me.cmdCancelarGasto = New System.Windows.Forms.Button()
+        Me.cmdAceptarGasto = New System.Windows.Forms.Button()
+        Me.Label41 = New System.Windows.Forms.Label()
+        Me.Label79 = New System.Windows.Forms.Label()
+        Me.dgGastoCompra = New System.Windows.Forms.DataGrid()
+        Me.TxtMoneda19 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label81 = New System.Windows.Forms.Label()
+        Me.Label45 = New System.Windows.Forms.Label()
+        Me.Panel5 = New System.Windows.Forms.Panel()
+        Me.Label48 = New System.Windows.Forms.Label()
+        Me.TxtMoneda22 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TextBox18 = New System.Windows.Forms.TextBox()
+        Me.Label46 = New System.Windows.Forms.Label()
+        Me.Label47 = New System.Windows.Forms.Label()
+        Me.cmdCancelarPorcentaje = New System.Windows.Forms.Button()
+        Me.cmdAceptarPorcentaje = New System.Windows.Forms.Button()
+        Me.dgPorcentajePrecio = New System.Windows.Forms.DataGrid()
+        Me.TxtMoneda28 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label57 = New System.Windows.Forms.Label()
+        Me.TextBox23 = New System.Windows.Forms.TextBox()
+        Me.Label58 = New System.Windows.Forms.Label()
+        Me.WinPopup1 = New WinPopup.WinPopup()
+        Me.TxtMoneda29 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
+        Me.LinkLabel2 = New System.Windows.Forms.LinkLabel()
+        Me.LinkLabel3 = New System.Windows.Forms.LinkLabel()
+        Me.Label33 = New System.Windows.Forms.Label()
+        Me.TxtMoneda26 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.TxtMoneda30 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.TxtMoneda31 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label14 = New System.Windows.Forms.Label()
+        Me.TxtMoneda33 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.btCancelarFp = New System.Windows.Forms.Button()
+        Me.btAceptarFp = New System.Windows.Forms.Button()
+        Me.LinkLabel4 = New System.Windows.Forms.LinkLabel()
+        Me.Panel6 = New System.Windows.Forms.Panel()
+        Me.Label73 = New System.Windows.Forms.Label()
+        Me.Label74 = New System.Windows.Forms.Label()
+        Me.Label75 = New System.Windows.Forms.Label()
+        Me.Label76 = New System.Windows.Forms.Label()
+        Me.Label77 = New System.Windows.Forms.Label()
+        Me.Label78 = New System.Windows.Forms.Label()
+        Me.TabControl1 = New System.Windows.Forms.TabControl()
+        Me.TabPage2 = New System.Windows.Forms.TabPage()
+        Me.dgFormaPago = New System.Windows.Forms.DataGrid()
+        Me.TxtMoneda32 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label52 = New System.Windows.Forms.Label()
+        Me.TxtMoneda35 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda36 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label53 = New System.Windows.Forms.Label()
+        Me.cmdAceptaFormaPago = New System.Windows.Forms.Button()
+        Me.cmdEliminaFormaPago = New System.Windows.Forms.Button()
+        Me.Label56 = New System.Windows.Forms.Label()
+        Me.TextBox5 = New System.Windows.Forms.TextBox()
+        Me.TextBox24 = New System.Windows.Forms.TextBox()
+        Me.Label59 = New System.Windows.Forms.Label()
+        Me.tabIndex3 = New System.Windows.Forms.TextBox()
+        Me.Label55 = New System.Windows.Forms.Label()
+        Me.Label60 = New System.Windows.Forms.Label()
+        Me.TxtMoneda34 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TabPage3 = New System.Windows.Forms.TabPage()
+        Me.Label64 = New System.Windows.Forms.Label()
+        Me.TextBox19 = New System.Windows.Forms.TextBox()
+        Me.Label72 = New System.Windows.Forms.Label()
+        Me.Label51 = New System.Windows.Forms.Label()
+        Me.TextBox13 = New System.Windows.Forms.TextBox()
+        Me.Label63 = New System.Windows.Forms.Label()
+        Me.Label50 = New System.Windows.Forms.Label()
+        Me.TextBox29 = New System.Windows.Forms.TextBox()
+        Me.Label43 = New System.Windows.Forms.Label()
+        Me.dgCheque = New System.Windows.Forms.DataGrid()
+        Me.TextBox26 = New System.Windows.Forms.TextBox()
+        Me.TextBox27 = New System.Windows.Forms.TextBox()
+        Me.TextBox28 = New System.Windows.Forms.TextBox()
+        Me.Label61 = New System.Windows.Forms.Label()
+        Me.Label62 = New System.Windows.Forms.Label()
+        Me.Label65 = New System.Windows.Forms.Label()
+        Me.TextBox30 = New System.Windows.Forms.TextBox()
+        Me.Label66 = New System.Windows.Forms.Label()
+        Me.Label67 = New System.Windows.Forms.Label()
+        Me.tabIndex4 = New System.Windows.Forms.TextBox()
+        Me.TabPage4 = New System.Windows.Forms.TabPage()
+        Me.dgTarjeta = New System.Windows.Forms.DataGrid()
+        Me.Label68 = New System.Windows.Forms.Label()
+        Me.TextBox31 = New System.Windows.Forms.TextBox()
+        Me.Label69 = New System.Windows.Forms.Label()
+        Me.TextBox32 = New System.Windows.Forms.TextBox()
+        Me.Label70 = New System.Windows.Forms.Label()
+        Me.tabIndex5 = New System.Windows.Forms.TextBox()
+        Me.TabPage5 = New System.Windows.Forms.TabPage()
+        Me.dgNotaCredito = New System.Windows.Forms.DataGrid()
+        Me.tabIndex6 = New System.Windows.Forms.TextBox()
+        Me.TextBox33 = New System.Windows.Forms.TextBox()
+        Me.Label71 = New System.Windows.Forms.Label()
+        Me.TxtMoneda37 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label54 = New System.Windows.Forms.Label()
+        Me.TxtMoneda38 = New TxtMoneda.TxtMoneda(Me.components)
+        CType(Me.dgDetalle, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Panel1.SuspendLayout()
+        CType(Me.NumericUpDown1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.DgCuotas, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupBox4.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        Me.Panel3.SuspendLayout()
+        CType(Me.dgOrdenCompra, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Panel4.SuspendLayout()
+        CType(Me.dgProductos, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.dgGastoCompra, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Panel5.SuspendLayout()
+        CType(Me.dgPorcentajePrecio, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Panel6.SuspendLayout()
+        Me.TabControl1.SuspendLayout()
+        Me.TabPage2.SuspendLayout()
+        CType(Me.dgFormaPago, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TabPage3.SuspendLayout()
+        CType(Me.dgCheque, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TabPage4.SuspendLayout()
+        CType(Me.dgTarjeta, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TabPage5.SuspendLayout()
+        CType(Me.dgNotaCredito, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'Label1
+        '
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.Location = New System.Drawing.Point(-24, 40)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(160, 23)
+        Me.Label1.TabIndex = 4
+        Me.Label1.Text = "proveedor"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox1
+        '
+        Me.TextBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox1.Location = New System.Drawing.Point(600, 16)
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(96, 20)
+        Me.TextBox1.TabIndex = 0
+        Me.TextBox1.Text = "TextBox1"
+        '
+        'Label2
+        '
+        Me.Label2.BackColor = System.Drawing.Color.Transparent
+        Me.Label2.Location = New System.Drawing.Point(-24, 64)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(160, 23)
+        Me.Label2.TabIndex = 2
+        Me.Label2.Text = "tipo comprobante"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox3
+        '
+        Me.TextBox3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox3.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox3.Location = New System.Drawing.Point(144, 64)
+        Me.TextBox3.MaxLength = 5
+        Me.TextBox3.Name = "TextBox3"
+        Me.TextBox3.Size = New System.Drawing.Size(104, 20)
+        Me.TextBox3.TabIndex = 5
+        Me.TextBox3.Text = "TEXTBOX3"
+        '
+        'Label4
+        '
+        Me.Label4.BackColor = System.Drawing.Color.Transparent
+        Me.Label4.Location = New System.Drawing.Point(-8, 120)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(144, 23)
+        Me.Label4.TabIndex = 7
+        Me.Label4.Text = "fecha"
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label5
+        '
+        Me.Label5.BackColor = System.Drawing.Color.Transparent
+        Me.Label5.Location = New System.Drawing.Point(-24, 144)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(160, 23)
+        Me.Label5.TabIndex = 9
+        Me.Label5.Text = "moneda"
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox6
+        '
+        Me.TextBox6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox6.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox6.Location = New System.Drawing.Point(144, 144)
+        Me.TextBox6.MaxLength = 5
+        Me.TextBox6.Name = "TextBox6"
+        Me.TextBox6.Size = New System.Drawing.Size(104, 20)
+        Me.TextBox6.TabIndex = 8
+        Me.TextBox6.Text = "TEXTBOX6"
+        '
+        'Label6
+        '
+        Me.Label6.BackColor = System.Drawing.Color.Transparent
+        Me.Label6.Location = New System.Drawing.Point(-24, 168)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(160, 23)
+        Me.Label6.TabIndex = 11
+        Me.Label6.Text = "cotizacion"
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label3
+        '
+        Me.Label3.BackColor = System.Drawing.Color.Transparent
+        Me.Label3.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label3.Location = New System.Drawing.Point(-24, 90)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(160, 23)
+        Me.Label3.TabIndex = 538
+        Me.Label3.Text = "numero"
+        Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox4
+        '
+        Me.TextBox4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox4.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox4.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TextBox4.ForeColor = System.Drawing.Color.IndianRed
+        Me.TextBox4.Location = New System.Drawing.Point(144, 88)
+        Me.TextBox4.MaxLength = 15
+        Me.TextBox4.Name = "TextBox4"
+        Me.TextBox4.Size = New System.Drawing.Size(208, 26)
+        Me.TextBox4.TabIndex = 6
+        Me.TextBox4.Text = "TEXTBOX4"
+        '
+        'TxtMoneda27
+        '
+        Me.TxtMoneda27.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda27.Location = New System.Drawing.Point(352, 280)
+        Me.TxtMoneda27.Name = "TxtMoneda27"
+        Me.TxtMoneda27.Size = New System.Drawing.Size(160, 20)
+        Me.TxtMoneda27.TabIndex = 535
+        Me.TxtMoneda27.Text = "TxtMoneda27_STOCKACTUAL"
+        Me.TxtMoneda27.TxtMonedaBase = "0"
+        Me.TxtMoneda27.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda25
+        '
+        Me.TxtMoneda25.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda25.Location = New System.Drawing.Point(352, 256)
+        Me.TxtMoneda25.Name = "TxtMoneda25"
+        Me.TxtMoneda25.Size = New System.Drawing.Size(160, 20)
+        Me.TxtMoneda25.TabIndex = 534
+        Me.TxtMoneda25.Text = "TxtMoneda25_COSTOPP"
+        Me.TxtMoneda25.TxtMonedaBase = "0"
+        Me.TxtMoneda25.TxtMonedaDecimales = Nothing
+        '
+        'Fecha1
+        '
+        Me.Fecha1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Fecha1.FechaDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.Fecha1.Location = New System.Drawing.Point(144, 120)
+        Me.Fecha1.MaxLength = 10
+        Me.Fecha1.Name = "Fecha1"
+        Me.Fecha1.Size = New System.Drawing.Size(104, 20)
+        Me.Fecha1.TabIndex = 7
+        Me.Fecha1.Text = "Fecha1"
+        '
+        'TxtMoneda24
+        '
+        Me.TxtMoneda24.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda24.Location = New System.Drawing.Point(16, 328)
+        Me.TxtMoneda24.Name = "TxtMoneda24"
+        Me.TxtMoneda24.Size = New System.Drawing.Size(160, 20)
+        Me.TxtMoneda24.TabIndex = 530
+        Me.TxtMoneda24.Text = "TxtMoneda24 - COTIZACIONPRECIO"
+        Me.TxtMoneda24.TxtMonedaBase = "0"
+        Me.TxtMoneda24.TxtMonedaDecimales = Nothing
+        '
+        'Label49
+        '
+        Me.Label49.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label49.BackColor = System.Drawing.Color.Transparent
+        Me.Label49.Location = New System.Drawing.Point(496, 120)
+        Me.Label49.Name = "Label49"
+        Me.Label49.Size = New System.Drawing.Size(96, 23)
+        Me.Label49.TabIndex = 529
+        Me.Label49.Text = "Base Imponible"
+        Me.Label49.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtMoneda23
+        '
+        Me.TxtMoneda23.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda23.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda23.Location = New System.Drawing.Point(600, 120)
+        Me.TxtMoneda23.Name = "TxtMoneda23"
+        Me.TxtMoneda23.Size = New System.Drawing.Size(104, 20)
+        Me.TxtMoneda23.TabIndex = 12
+        Me.TxtMoneda23.Text = "TxtMoneda23"
+        Me.TxtMoneda23.TxtMonedaBase = "0"
+        Me.TxtMoneda23.TxtMonedaDecimales = Nothing
+        '
+        'Label21
+        '
+        Me.Label21.BackColor = System.Drawing.Color.Transparent
+        Me.Label21.Location = New System.Drawing.Point(264, 144)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(272, 23)
+        Me.Label21.TabIndex = 23
+        Me.Label21.Text = "Label21"
+        Me.Label21.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TxtMoneda2
+        '
+        Me.TxtMoneda2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda2.Location = New System.Drawing.Point(16, 280)
+        Me.TxtMoneda2.Name = "TxtMoneda2"
+        Me.TxtMoneda2.Size = New System.Drawing.Size(160, 20)
+        Me.TxtMoneda2.TabIndex = 7
+        Me.TxtMoneda2.Text = "TxtMoneda2"
+        Me.TxtMoneda2.TxtMonedaBase = "0"
+        Me.TxtMoneda2.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda1
+        '
+        Me.TxtMoneda1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda1.Location = New System.Drawing.Point(144, 168)
+        Me.TxtMoneda1.Name = "TxtMoneda1"
+        Me.TxtMoneda1.Size = New System.Drawing.Size(104, 20)
+        Me.TxtMoneda1.TabIndex = 9
+        Me.TxtMoneda1.Text = "TxtMoneda1"
+        Me.TxtMoneda1.TxtMonedaBase = "0"
+        Me.TxtMoneda1.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda20
+        '
+        Me.TxtMoneda20.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda20.Location = New System.Drawing.Point(184, 280)
+        Me.TxtMoneda20.Name = "TxtMoneda20"
+        Me.TxtMoneda20.Size = New System.Drawing.Size(160, 20)
+        Me.TxtMoneda20.TabIndex = 524
+        Me.TxtMoneda20.Text = "TxtMoneda20 - COHEFICIENTE"
+        Me.TxtMoneda20.TxtMonedaBase = "0"
+        Me.TxtMoneda20.TxtMonedaDecimales = Nothing
+        '
+        'Label30
+        '
+        Me.Label30.BackColor = System.Drawing.Color.Transparent
+        Me.Label30.Location = New System.Drawing.Point(264, 16)
+        Me.Label30.Name = "Label30"
+        Me.Label30.Size = New System.Drawing.Size(520, 23)
+        Me.Label30.TabIndex = 484
+        Me.Label30.Text = "Label30"
+        Me.Label30.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label31
+        '
+        Me.Label31.BackColor = System.Drawing.Color.Transparent
+        Me.Label31.Location = New System.Drawing.Point(-24, 15)
+        Me.Label31.Name = "Label31"
+        Me.Label31.Size = New System.Drawing.Size(160, 23)
+        Me.Label31.TabIndex = 483
+        Me.Label31.Text = "sucursal"
+        Me.Label31.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox8
+        '
+        Me.TextBox8.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox8.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox8.Location = New System.Drawing.Point(144, 16)
+        Me.TextBox8.MaxLength = 10
+        Me.TextBox8.Name = "TextBox8"
+        Me.TextBox8.Size = New System.Drawing.Size(104, 20)
+        Me.TextBox8.TabIndex = 3
+        Me.TextBox8.Text = "TEXTBOX8"
+        '
+        'TxtMoneda17
+        '
+        Me.TxtMoneda17.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda17.Location = New System.Drawing.Point(184, 256)
+        Me.TxtMoneda17.Name = "TxtMoneda17"
+        Me.TxtMoneda17.Size = New System.Drawing.Size(160, 20)
+        Me.TxtMoneda17.TabIndex = 481
+        Me.TxtMoneda17.Text = "TxtMoneda17 - IVA"
+        Me.TxtMoneda17.TxtMonedaBase = "0"
+        Me.TxtMoneda17.TxtMonedaDecimales = Nothing
+        '
+        'Label28
+        '
+        Me.Label28.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label28.BackColor = System.Drawing.Color.Transparent
+        Me.Label28.Location = New System.Drawing.Point(256, 96)
+        Me.Label28.Name = "Label28"
+        Me.Label28.Size = New System.Drawing.Size(112, 23)
+        Me.Label28.TabIndex = 458
+        Me.Label28.Text = "responsable"
+        Me.Label28.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox7
+        '
+        Me.TextBox7.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox7.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox7.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox7.Location = New System.Drawing.Point(376, 96)
+        Me.TextBox7.MaxLength = 5
+        Me.TextBox7.Name = "TextBox7"
+        Me.TextBox7.Size = New System.Drawing.Size(104, 20)
+        Me.TextBox7.TabIndex = 10
+        Me.TextBox7.Text = "TEXTBOX7"
+        '
+        'Label29
+        '
+        Me.Label29.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label29.BackColor = System.Drawing.Color.Transparent
+        Me.Label29.Location = New System.Drawing.Point(496, 96)
+        Me.Label29.Name = "Label29"
+        Me.Label29.Size = New System.Drawing.Size(480, 23)
+        Me.Label29.TabIndex = 459
+        Me.Label29.Text = "Label29"
+        Me.Label29.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TxtMoneda15
+        '
+        Me.TxtMoneda15.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda15.Location = New System.Drawing.Point(16, 304)
+        Me.TxtMoneda15.Name = "TxtMoneda15"
+        Me.TxtMoneda15.Size = New System.Drawing.Size(160, 20)
+        Me.TxtMoneda15.TabIndex = 456
+        Me.TxtMoneda15.Text = "TxtMoneda15 - COTIZACIONPRODUCTO"
+        Me.TxtMoneda15.TxtMonedaBase = "0"
+        Me.TxtMoneda15.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda8
+        '
+        Me.TxtMoneda8.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda8.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda8.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtMoneda8.Location = New System.Drawing.Point(613, 424)
+        Me.TxtMoneda8.Name = "TxtMoneda8"
+        Me.TxtMoneda8.ReadOnly = True
+        Me.TxtMoneda8.Size = New System.Drawing.Size(147, 20)
+        Me.TxtMoneda8.TabIndex = 455
+        Me.TxtMoneda8.Text = "TxtMoneda8"
+        Me.TxtMoneda8.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda8.TxtMonedaBase = "0"
+        Me.TxtMoneda8.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda7
+        '
+        Me.TxtMoneda7.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda7.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda7.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtMoneda7.Location = New System.Drawing.Point(467, 424)
+        Me.TxtMoneda7.Name = "TxtMoneda7"
+        Me.TxtMoneda7.ReadOnly = True
+        Me.TxtMoneda7.Size = New System.Drawing.Size(147, 20)
+        Me.TxtMoneda7.TabIndex = 454
+        Me.TxtMoneda7.Text = "TxtMoneda7"
+        Me.TxtMoneda7.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda7.TxtMonedaBase = "0"
+        Me.TxtMoneda7.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda6
+        '
+        Me.TxtMoneda6.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda6.Location = New System.Drawing.Point(613, 208)
+        Me.TxtMoneda6.Name = "TxtMoneda6"
+        Me.TxtMoneda6.ReadOnly = True
+        Me.TxtMoneda6.Size = New System.Drawing.Size(147, 20)
+        Me.TxtMoneda6.TabIndex = 453
+        Me.TxtMoneda6.Text = "TxtMoneda6"
+        Me.TxtMoneda6.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda6.TxtMonedaBase = "0"
+        Me.TxtMoneda6.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda5
+        '
+        Me.TxtMoneda5.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda5.Location = New System.Drawing.Point(467, 208)
+        Me.TxtMoneda5.Name = "TxtMoneda5"
+        Me.TxtMoneda5.ReadOnly = True
+        Me.TxtMoneda5.Size = New System.Drawing.Size(147, 20)
+        Me.TxtMoneda5.TabIndex = 452
+        Me.TxtMoneda5.Text = "TxtMoneda5"
+        Me.TxtMoneda5.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda5.TxtMonedaBase = "0"
+        Me.TxtMoneda5.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda4
+        '
+        Me.TxtMoneda4.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda4.Location = New System.Drawing.Point(321, 208)
+        Me.TxtMoneda4.Name = "TxtMoneda4"
+        Me.TxtMoneda4.Size = New System.Drawing.Size(147, 20)
+        Me.TxtMoneda4.TabIndex = 16
+        Me.TxtMoneda4.Text = "TxtMoneda4"
+        Me.TxtMoneda4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda4.TxtMonedaBase = "0"
+        Me.TxtMoneda4.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda3
+        '
+        Me.TxtMoneda3.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda3.Location = New System.Drawing.Point(175, 208)
+        Me.TxtMoneda3.Name = "TxtMoneda3"
+        Me.TxtMoneda3.Size = New System.Drawing.Size(147, 20)
+        Me.TxtMoneda3.TabIndex = 15
+        Me.TxtMoneda3.Text = "TxtMoneda3"
+        Me.TxtMoneda3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda3.TxtMonedaBase = "0"
+        Me.TxtMoneda3.TxtMonedaDecimales = Nothing
+        '
+        'Label13
+        '
+        Me.Label13.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label13.BackColor = System.Drawing.Color.Transparent
+        Me.Label13.Location = New System.Drawing.Point(648, 184)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(112, 23)
+        Me.Label13.TabIndex = 443
+        Me.Label13.Text = "gravada"
+        Me.Label13.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label12
+        '
+        Me.Label12.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label12.BackColor = System.Drawing.Color.Transparent
+        Me.Label12.Location = New System.Drawing.Point(488, 184)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(120, 23)
+        Me.Label12.TabIndex = 442
+        Me.Label12.Text = "exenta"
+        Me.Label12.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label11
+        '
+        Me.Label11.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label11.BackColor = System.Drawing.Color.Transparent
+        Me.Label11.Location = New System.Drawing.Point(352, 184)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(112, 23)
+        Me.Label11.TabIndex = 441
+        Me.Label11.Text = "costo"
+        Me.Label11.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label10
+        '
+        Me.Label10.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label10.BackColor = System.Drawing.Color.Transparent
+        Me.Label10.Location = New System.Drawing.Point(202, 184)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(120, 23)
+        Me.Label10.TabIndex = 440
+        Me.Label10.Text = "cantidad"
+        Me.Label10.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label8
+        '
+        Me.Label8.BackColor = System.Drawing.Color.Transparent
+        Me.Label8.Location = New System.Drawing.Point(16, 184)
+        Me.Label8.Name = "Label8"
+        Me.Label8.TabIndex = 438
+        Me.Label8.Text = "Producto"
+        Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TextBox10
+        '
+        Me.TextBox10.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox10.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox10.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox10.Location = New System.Drawing.Point(16, 232)
+        Me.TextBox10.MaxLength = 80
+        Me.TextBox10.Name = "TextBox10"
+        Me.TextBox10.ReadOnly = True
+        Me.TextBox10.Size = New System.Drawing.Size(744, 20)
+        Me.TextBox10.TabIndex = 9
+        Me.TextBox10.Text = "TEXTBOX10"
+        '
+        'TextBox9
+        '
+        Me.TextBox9.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox9.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox9.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox9.Location = New System.Drawing.Point(16, 208)
+        Me.TextBox9.MaxLength = 25
+        Me.TextBox9.Name = "TextBox9"
+        Me.TextBox9.Size = New System.Drawing.Size(160, 20)
+        Me.TextBox9.TabIndex = 14
+        Me.TextBox9.Text = "TEXTBOX9"
+        '
+        'TextBox2
+        '
+        Me.TextBox2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox2.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox2.Location = New System.Drawing.Point(144, 40)
+        Me.TextBox2.MaxLength = 30
+        Me.TextBox2.Name = "TextBox2"
+        Me.TextBox2.Size = New System.Drawing.Size(104, 20)
+        Me.TextBox2.TabIndex = 4
+        Me.TextBox2.Text = "TEXTBOX2"
+        '
+        'Volcar1
+        '
+        Me.Volcar1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Volcar1.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Volcar1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Volcar1.Image = CType(resources.GetObject("Volcar1.Image"), System.Drawing.Image)
+        Me.Volcar1.Location = New System.Drawing.Point(760, 256)
+        Me.Volcar1.Name = "Volcar1"
+        Me.Volcar1.Size = New System.Drawing.Size(25, 25)
+        Me.Volcar1.TabIndex = 414
+        Me.Volcar1.TabStop = False
+        '
+        'Label19
+        '
+        Me.Label19.BackColor = System.Drawing.Color.Transparent
+        Me.Label19.Location = New System.Drawing.Point(264, 40)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Size = New System.Drawing.Size(520, 23)
+        Me.Label19.TabIndex = 35
+        Me.Label19.Text = "Label19"
+        Me.Label19.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Borrar2
+        '
+        Me.Borrar2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Borrar2.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Borrar2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Borrar2.Image = CType(resources.GetObject("Borrar2.Image"), System.Drawing.Image)
+        Me.Borrar2.Location = New System.Drawing.Point(760, 280)
+        Me.Borrar2.Name = "Borrar2"
+        Me.Borrar2.Size = New System.Drawing.Size(25, 25)
+        Me.Borrar2.TabIndex = 417
+        Me.Borrar2.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.Borrar2, "Eliminar Detalle")
+        '
+        'Borrar1
+        '
+        Me.Borrar1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Borrar1.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Borrar1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Borrar1.Image = CType(resources.GetObject("Borrar1.Image"), System.Drawing.Image)
+        Me.Borrar1.Location = New System.Drawing.Point(760, 280)
+        Me.Borrar1.Name = "Borrar1"
+        Me.Borrar1.Size = New System.Drawing.Size(25, 25)
+        Me.Borrar1.TabIndex = 416
+        Me.Borrar1.TabStop = False
+        '
+        'dgDetalle
+        '
+        Me.dgDetalle.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgDetalle.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.dgDetalle.CaptionText = "Detalle"
+        Me.dgDetalle.DataMember = ""
+        Me.dgDetalle.FlatMode = True
+        Me.dgDetalle.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.dgDetalle.Location = New System.Drawing.Point(16, 256)
+        Me.dgDetalle.Name = "dgDetalle"
+        Me.dgDetalle.Size = New System.Drawing.Size(744, 160)
+        Me.dgDetalle.TabIndex = 425
+        '
+        'txtFocus
+        '
+        Me.txtFocus.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtFocus.Location = New System.Drawing.Point(16, 256)
+        Me.txtFocus.Name = "txtFocus"
+        Me.txtFocus.Size = New System.Drawing.Size(160, 20)
+        Me.txtFocus.TabIndex = 407
+        Me.txtFocus.Text = "txtFocus"
+        '
+        'Label20
+        '
+        Me.Label20.BackColor = System.Drawing.Color.Transparent
+        Me.Label20.Location = New System.Drawing.Point(264, 64)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(520, 23)
+        Me.Label20.TabIndex = 36
+        Me.Label20.Text = "Label20"
+        Me.Label20.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label18
+        '
+        Me.Label18.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label18.BackColor = System.Drawing.Color.Transparent
+        Me.Label18.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label18.Location = New System.Drawing.Point(392, 544)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(208, 23)
+        Me.Label18.TabIndex = 463
+        Me.Label18.Text = "total factura"
+        Me.Label18.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label17
+        '
+        Me.Label17.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label17.BackColor = System.Drawing.Color.Transparent
+        Me.Label17.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label17.Location = New System.Drawing.Point(560, 472)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(48, 23)
+        Me.Label17.TabIndex = 462
+        Me.Label17.Text = "IVA"
+        Me.Label17.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label16
+        '
+        Me.Label16.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label16.BackColor = System.Drawing.Color.Transparent
+        Me.Label16.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label16.Location = New System.Drawing.Point(464, 144)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(128, 23)
+        Me.Label16.TabIndex = 461
+        Me.Label16.Text = "descuento"
+        Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label15
+        '
+        Me.Label15.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label15.BackColor = System.Drawing.Color.Transparent
+        Me.Label15.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label15.Location = New System.Drawing.Point(360, 448)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(240, 23)
+        Me.Label15.TabIndex = 460
+        Me.Label15.Text = "Sub Total"
+        Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtMoneda12
+        '
+        Me.TxtMoneda12.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda12.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda12.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtMoneda12.Location = New System.Drawing.Point(613, 544)
+        Me.TxtMoneda12.Name = "TxtMoneda12"
+        Me.TxtMoneda12.ReadOnly = True
+        Me.TxtMoneda12.Size = New System.Drawing.Size(147, 20)
+        Me.TxtMoneda12.TabIndex = 459
+        Me.TxtMoneda12.Text = "TxtMoneda12"
+        Me.TxtMoneda12.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda12.TxtMonedaBase = "0"
+        Me.TxtMoneda12.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda11
+        '
+        Me.TxtMoneda11.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda11.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda11.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtMoneda11.Location = New System.Drawing.Point(613, 472)
+        Me.TxtMoneda11.Name = "TxtMoneda11"
+        Me.TxtMoneda11.Size = New System.Drawing.Size(147, 20)
+        Me.TxtMoneda11.TabIndex = 458
+        Me.TxtMoneda11.Text = "TxtMoneda11"
+        Me.TxtMoneda11.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda11.TxtMonedaBase = "0"
+        Me.TxtMoneda11.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda10
+        '
+        Me.TxtMoneda10.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda10.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda10.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtMoneda10.Location = New System.Drawing.Point(600, 144)
+        Me.TxtMoneda10.Name = "TxtMoneda10"
+        Me.TxtMoneda10.Size = New System.Drawing.Size(104, 20)
+        Me.TxtMoneda10.TabIndex = 13
+        Me.TxtMoneda10.Text = "TxtMoneda10"
+        Me.TxtMoneda10.TxtMonedaBase = "0"
+        Me.TxtMoneda10.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda9
+        '
+        Me.TxtMoneda9.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda9.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda9.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtMoneda9.Location = New System.Drawing.Point(613, 448)
+        Me.TxtMoneda9.Name = "TxtMoneda9"
+        Me.TxtMoneda9.ReadOnly = True
+        Me.TxtMoneda9.Size = New System.Drawing.Size(147, 20)
+        Me.TxtMoneda9.TabIndex = 456
+        Me.TxtMoneda9.Text = "TxtMoneda9"
+        Me.TxtMoneda9.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda9.TxtMonedaBase = "0"
+        Me.TxtMoneda9.TxtMonedaDecimales = Nothing
+        '
+        'cmdEliminar
+        '
+        Me.cmdEliminar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdEliminar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdEliminar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdEliminar.Image = CType(resources.GetObject("cmdEliminar.Image"), System.Drawing.Image)
+        Me.cmdEliminar.Location = New System.Drawing.Point(3, 132)
+        Me.cmdEliminar.Name = "cmdEliminar"
+        Me.cmdEliminar.Size = New System.Drawing.Size(35, 35)
+        Me.cmdEliminar.TabIndex = 4
+        Me.ToolTip1.SetToolTip(Me.cmdEliminar, "Eliminar un Comprobante")
+        '
+        'cmdNuevo
+        '
+        Me.cmdNuevo.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdNuevo.BackColor = System.Drawing.Color.Transparent
+        Me.cmdNuevo.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdNuevo.Image = CType(resources.GetObject("cmdNuevo.Image"), System.Drawing.Image)
+        Me.cmdNuevo.Location = New System.Drawing.Point(3, 4)
+        Me.cmdNuevo.Name = "cmdNuevo"
+        Me.cmdNuevo.Size = New System.Drawing.Size(35, 35)
+        Me.cmdNuevo.TabIndex = 0
+        Me.ToolTip1.SetToolTip(Me.cmdNuevo, "Crear un nuevo Comprobante")
+        '
+        'cmdPrimero
+        '
+        Me.cmdPrimero.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdPrimero.BackColor = System.Drawing.Color.Transparent
+        Me.cmdPrimero.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdPrimero.Location = New System.Drawing.Point(35, 4)
+        Me.cmdPrimero.Name = "cmdPrimero"
+        Me.cmdPrimero.Size = New System.Drawing.Size(35, 35)
+        Me.cmdPrimero.TabIndex = 5
+        Me.cmdPrimero.Text = "<<"
+        Me.ToolTip1.SetToolTip(Me.cmdPrimero, "Ir al primer registro")
+        '
+        'cmdBuscar
+        '
+        Me.cmdBuscar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdBuscar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdBuscar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdBuscar.Image = CType(resources.GetObject("cmdBuscar.Image"), System.Drawing.Image)
+        Me.cmdBuscar.Location = New System.Drawing.Point(35, 132)
+        Me.cmdBuscar.Name = "cmdBuscar"
+        Me.cmdBuscar.Size = New System.Drawing.Size(35, 35)
+        Me.cmdBuscar.TabIndex = 9
+        Me.ToolTip1.SetToolTip(Me.cmdBuscar, "Buscar Comprobante")
+        '
+        'cmdCancelar
+        '
+        Me.cmdCancelar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdCancelar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdCancelar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdCancelar.Image = CType(resources.GetObject("cmdCancelar.Image"), System.Drawing.Image)
+        Me.cmdCancelar.Location = New System.Drawing.Point(3, 100)
+        Me.cmdCancelar.Name = "cmdCancelar"
+        Me.cmdCancelar.Size = New System.Drawing.Size(35, 35)
+        Me.cmdCancelar.TabIndex = 3
+        Me.ToolTip1.SetToolTip(Me.cmdCancelar, "Cancelar la acción actual")
+        '
+        'cmdGrabar
+        '
+        Me.cmdGrabar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdGrabar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdGrabar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdGrabar.Image = CType(resources.GetObject("cmdGrabar.Image"), System.Drawing.Image)
+        Me.cmdGrabar.Location = New System.Drawing.Point(3, 68)
+        Me.cmdGrabar.Name = "cmdGrabar"
+        Me.cmdGrabar.Size = New System.Drawing.Size(35, 35)
+        Me.cmdGrabar.TabIndex = 2
+        Me.cmdGrabar.Tag = ""
+        Me.ToolTip1.SetToolTip(Me.cmdGrabar, "Grabar el Comprobante")
+        '
+        'cmdModificar
+        '
+        Me.cmdModificar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdModificar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdModificar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdModificar.Image = CType(resources.GetObject("cmdModificar.Image"), System.Drawing.Image)
+        Me.cmdModificar.Location = New System.Drawing.Point(3, 36)
+        Me.cmdModificar.Name = "cmdModificar"
+        Me.cmdModificar.Size = New System.Drawing.Size(35, 35)
+        Me.cmdModificar.TabIndex = 1
+        Me.ToolTip1.SetToolTip(Me.cmdModificar, "Modificar un Comprobante")
+        '
+        'cmdUltimo
+        '
+        Me.cmdUltimo.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdUltimo.BackColor = System.Drawing.Color.Transparent
+        Me.cmdUltimo.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdUltimo.Location = New System.Drawing.Point(35, 100)
+        Me.cmdUltimo.Name = "cmdUltimo"
+        Me.cmdUltimo.Size = New System.Drawing.Size(35, 35)
+        Me.cmdUltimo.TabIndex = 8
+        Me.cmdUltimo.Text = ">>"
+        Me.ToolTip1.SetToolTip(Me.cmdUltimo, "Ir al últmo registro")
+        '
+        'cmdSiguiente
+        '
+        Me.cmdSiguiente.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdSiguiente.BackColor = System.Drawing.Color.Transparent
+        Me.cmdSiguiente.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdSiguiente.Location = New System.Drawing.Point(35, 68)
+        Me.cmdSiguiente.Name = "cmdSiguiente"
+        Me.cmdSiguiente.Size = New System.Drawing.Size(35, 35)
+        Me.cmdSiguiente.TabIndex = 7
+        Me.cmdSiguiente.Text = ">"
+        Me.ToolTip1.SetToolTip(Me.cmdSiguiente, "Ir al registro siguiente")
+        '
+        'cmdAnterior
+        '
+        Me.cmdAnterior.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdAnterior.BackColor = System.Drawing.Color.Transparent
+        Me.cmdAnterior.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdAnterior.Location = New System.Drawing.Point(35, 36)
+        Me.cmdAnterior.Name = "cmdAnterior"
+        Me.cmdAnterior.Size = New System.Drawing.Size(35, 35)
+        Me.cmdAnterior.TabIndex = 6
+        Me.cmdAnterior.Text = "<"
+        Me.ToolTip1.SetToolTip(Me.cmdAnterior, "Ir al registro anterior")
+        '
+        'pbActualizarOrdenCompra
+        '
+        Me.pbActualizarOrdenCompra.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.pbActualizarOrdenCompra.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.pbActualizarOrdenCompra.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pbActualizarOrdenCompra.Image = CType(resources.GetObject("pbActualizarOrdenCompra.Image"), System.Drawing.Image)
+        Me.pbActualizarOrdenCompra.Location = New System.Drawing.Point(273, 39)
+        Me.pbActualizarOrdenCompra.Name = "pbActualizarOrdenCompra"
+        Me.pbActualizarOrdenCompra.Size = New System.Drawing.Size(25, 25)
+        Me.pbActualizarOrdenCompra.TabIndex = 416
+        Me.pbActualizarOrdenCompra.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.pbActualizarOrdenCompra, "Agregar detalle")
+        '
+        'pbEliminarOrdenCompra
+        '
+        Me.pbEliminarOrdenCompra.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.pbEliminarOrdenCompra.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.pbEliminarOrdenCompra.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pbEliminarOrdenCompra.Image = CType(resources.GetObject("pbEliminarOrdenCompra.Image"), System.Drawing.Image)
+        Me.pbEliminarOrdenCompra.Location = New System.Drawing.Point(297, 39)
+        Me.pbEliminarOrdenCompra.Name = "pbEliminarOrdenCompra"
+        Me.pbEliminarOrdenCompra.Size = New System.Drawing.Size(25, 25)
+        Me.pbEliminarOrdenCompra.TabIndex = 418
+        Me.pbEliminarOrdenCompra.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.pbEliminarOrdenCompra, "Eliminar Detalle")
+        '
+        'pbEliminarGasto
+        '
+        Me.pbEliminarGasto.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.pbEliminarGasto.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.pbEliminarGasto.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pbEliminarGasto.Image = CType(resources.GetObject("pbEliminarGasto.Image"), System.Drawing.Image)
+        Me.pbEliminarGasto.Location = New System.Drawing.Point(335, 96)
+        Me.pbEliminarGasto.Name = "pbEliminarGasto"
+        Me.pbEliminarGasto.Size = New System.Drawing.Size(25, 25)
+        Me.pbEliminarGasto.TabIndex = 418
+        Me.pbEliminarGasto.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.pbEliminarGasto, "Eliminar Detalle")
+        '
+        'pbActualizarGasto
+        '
+        Me.pbActualizarGasto.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.pbActualizarGasto.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.pbActualizarGasto.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pbActualizarGasto.Image = CType(resources.GetObject("pbActualizarGasto.Image"), System.Drawing.Image)
+        Me.pbActualizarGasto.Location = New System.Drawing.Point(311, 96)
+        Me.pbActualizarGasto.Name = "pbActualizarGasto"
+        Me.pbActualizarGasto.Size = New System.Drawing.Size(25, 25)
+        Me.pbActualizarGasto.TabIndex = 416
+        Me.pbActualizarGasto.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.pbActualizarGasto, "Agregar detalle")
+        '
+        'pbEliminarPorcentaje
+        '
+        Me.pbEliminarPorcentaje.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.pbEliminarPorcentaje.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.pbEliminarPorcentaje.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pbEliminarPorcentaje.Image = CType(resources.GetObject("pbEliminarPorcentaje.Image"), System.Drawing.Image)
+        Me.pbEliminarPorcentaje.Location = New System.Drawing.Point(297, 39)
+        Me.pbEliminarPorcentaje.Name = "pbEliminarPorcentaje"
+        Me.pbEliminarPorcentaje.Size = New System.Drawing.Size(25, 25)
+        Me.pbEliminarPorcentaje.TabIndex = 418
+        Me.pbEliminarPorcentaje.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.pbEliminarPorcentaje, "Eliminar Detalle")
+        '
+        'pbActualizarPorcentaje
+        '
+        Me.pbActualizarPorcentaje.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.pbActualizarPorcentaje.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.pbActualizarPorcentaje.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pbActualizarPorcentaje.Image = CType(resources.GetObject("pbActualizarPorcentaje.Image"), System.Drawing.Image)
+        Me.pbActualizarPorcentaje.Location = New System.Drawing.Point(273, 39)
+        Me.pbActualizarPorcentaje.Name = "pbActualizarPorcentaje"
+        Me.pbActualizarPorcentaje.Size = New System.Drawing.Size(25, 25)
+        Me.pbActualizarPorcentaje.TabIndex = 416
+        Me.pbActualizarPorcentaje.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.pbActualizarPorcentaje, "Agregar detalle")
+        '
+        'Volcar2
+        '
+        Me.Volcar2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Volcar2.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Volcar2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Volcar2.Image = CType(resources.GetObject("Volcar2.Image"), System.Drawing.Image)
+        Me.Volcar2.Location = New System.Drawing.Point(760, 256)
+        Me.Volcar2.Name = "Volcar2"
+        Me.Volcar2.Size = New System.Drawing.Size(25, 25)
+        Me.Volcar2.TabIndex = 415
+        Me.Volcar2.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.Volcar2, "Agregar detalle")
+        '
+        'pbActualizarProducto
+        '
+        Me.pbActualizarProducto.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.pbActualizarProducto.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.pbActualizarProducto.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pbActualizarProducto.Image = CType(resources.GetObject("pbActualizarProducto.Image"), System.Drawing.Image)
+        Me.pbActualizarProducto.Location = New System.Drawing.Point(726, 96)
+        Me.pbActualizarProducto.Name = "pbActualizarProducto"
+        Me.pbActualizarProducto.Size = New System.Drawing.Size(25, 25)
+        Me.pbActualizarProducto.TabIndex = 460
+        Me.pbActualizarProducto.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.pbActualizarProducto, "Agregar detalle")
+        '
+        'pbEliminarProducto
+        '
+        Me.pbEliminarProducto.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.pbEliminarProducto.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.pbEliminarProducto.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pbEliminarProducto.Image = CType(resources.GetObject("pbEliminarProducto.Image"), System.Drawing.Image)
+        Me.pbEliminarProducto.Location = New System.Drawing.Point(750, 96)
+        Me.pbEliminarProducto.Name = "pbEliminarProducto"
+        Me.pbEliminarProducto.Size = New System.Drawing.Size(25, 25)
+        Me.pbEliminarProducto.TabIndex = 461
+        Me.pbEliminarProducto.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.pbEliminarProducto, "Eliminar Detalle")
+        '
+        'cmdCargarProductos
+        '
+        Me.cmdCargarProductos.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdCargarProductos.BackColor = System.Drawing.Color.Transparent
+        Me.cmdCargarProductos.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdCargarProductos.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdCargarProductos.Location = New System.Drawing.Point(692, 96)
+        Me.cmdCargarProductos.Name = "cmdCargarProductos"
+        Me.cmdCargarProductos.Size = New System.Drawing.Size(35, 25)
+        Me.cmdCargarProductos.TabIndex = 467
+        Me.cmdCargarProductos.Text = "C"
+        Me.ToolTip1.SetToolTip(Me.cmdCargarProductos, "Ir al últmo registro")
+        '
+        'cmdConsulta
+        '
+        Me.cmdConsulta.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdConsulta.BackColor = System.Drawing.Color.Transparent
+        Me.cmdConsulta.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdConsulta.Image = CType(resources.GetObject("cmdConsulta.Image"), System.Drawing.Image)
+        Me.cmdConsulta.Location = New System.Drawing.Point(759, 208)
+        Me.cmdConsulta.Name = "cmdConsulta"
+        Me.cmdConsulta.Size = New System.Drawing.Size(26, 44)
+        Me.cmdConsulta.TabIndex = 416
+        '
+        'TopLeftColor
+        '
+        Me.TopLeftColor.Color = System.Drawing.SystemColors.Control
+        Me.TopLeftColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold)
+        Me.TopLeftColor.ForeColor = System.Drawing.Color.Cyan
+        Me.TopLeftColor.Location = New System.Drawing.Point(0, 0)
+        Me.TopLeftColor.Name = "TopLeftColor"
+        Me.TopLeftColor.Size = New System.Drawing.Size(12, 12)
+        Me.TopLeftColor.TabIndex = 2
+        Me.TopLeftColor.Text = "ColorPicker1"
+        Me.TopLeftColor.TextDisplayed = False
+        '
+        'BottomRightColor
+        '
+        Me.BottomRightColor.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.BottomRightColor.Color = System.Drawing.SystemColors.Control
+        Me.BottomRightColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold)
+        Me.BottomRightColor.Location = New System.Drawing.Point(783, 565)
+        Me.BottomRightColor.Name = "BottomRightColor"
+        Me.BottomRightColor.Size = New System.Drawing.Size(12, 12)
+        Me.BottomRightColor.TabIndex = 1
+        Me.BottomRightColor.Text = "ColorPicker1"
+        Me.BottomRightColor.TextDisplayed = False
+        '
+        'Panel1
+        '
+        Me.Panel1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel1.BackColor = System.Drawing.Color.Transparent
+        Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel1.Controls.Add(Me.Fecha2)
+        Me.Panel1.Controls.Add(Me.TextBox25)
+        Me.Panel1.Controls.Add(Me.TxtMoneda16)
+        Me.Panel1.Controls.Add(Me.NumericUpDown1)
+        Me.Panel1.Controls.Add(Me.TxtMoneda14)
+        Me.Panel1.Controls.Add(Me.TxtMoneda13)
+        Me.Panel1.Controls.Add(Me.btCancelar)
+        Me.Panel1.Controls.Add(Me.btAceptar)
+        Me.Panel1.Controls.Add(Me.Label26)
+        Me.Panel1.Controls.Add(Me.Label25)
+        Me.Panel1.Controls.Add(Me.Label24)
+        Me.Panel1.Controls.Add(Me.DgCuotas)
+        Me.Panel1.Controls.Add(Me.Label23)
+        Me.Panel1.Controls.Add(Me.Label22)
+        Me.Panel1.Controls.Add(Me.textfocus2)
+        Me.Panel1.Controls.Add(Me.Label27)
+        Me.Panel1.Location = New System.Drawing.Point(232, 168)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(336, 255)
+        Me.Panel1.TabIndex = 446
+        '
+        'Fecha2
+        '
+        Me.Fecha2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Fecha2.FechaDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.Fecha2.Location = New System.Drawing.Point(176, 8)
+        Me.Fecha2.MaxLength = 10
+        Me.Fecha2.Name = "Fecha2"
+        Me.Fecha2.Size = New System.Drawing.Size(104, 20)
+        Me.Fecha2.TabIndex = 0
+        Me.Fecha2.Text = "Fecha2"
+        '
+        'TextBox25
+        '
+        Me.TextBox25.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox25.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox25.Location = New System.Drawing.Point(73, 80)
+        Me.TextBox25.Name = "TextBox25"
+        Me.TextBox25.Size = New System.Drawing.Size(103, 20)
+        Me.TextBox25.TabIndex = 3
+        Me.TextBox25.Text = "TextBox25"
+        '
+        'TxtMoneda16
+        '
+        Me.TxtMoneda16.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda16.Location = New System.Drawing.Point(13, 80)
+        Me.TxtMoneda16.Name = "TxtMoneda16"
+        Me.TxtMoneda16.ReadOnly = True
+        Me.TxtMoneda16.Size = New System.Drawing.Size(61, 20)
+        Me.TxtMoneda16.TabIndex = 2
+        Me.TxtMoneda16.Text = "TxtMoneda16"
+        Me.TxtMoneda16.TxtMonedaBase = "0"
+        Me.TxtMoneda16.TxtMonedaDecimales = Nothing
+        '
+        'NumericUpDown1
+        '
+        Me.NumericUpDown1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.NumericUpDown1.Location = New System.Drawing.Point(176, 32)
+        Me.NumericUpDown1.Name = "NumericUpDown1"
+        Me.NumericUpDown1.Size = New System.Drawing.Size(104, 20)
+        Me.NumericUpDown1.TabIndex = 1
+        '
+        'TxtMoneda14
+        '
+        Me.TxtMoneda14.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda14.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda14.Location = New System.Drawing.Point(175, 192)
+        Me.TxtMoneda14.Name = "TxtMoneda14"
+        Me.TxtMoneda14.ReadOnly = True
+        Me.TxtMoneda14.Size = New System.Drawing.Size(147, 20)
+        Me.TxtMoneda14.TabIndex = 461
+        Me.TxtMoneda14.Text = "TxtMoneda14"
+        Me.TxtMoneda14.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda14.TxtMonedaBase = "0"
+        Me.TxtMoneda14.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda13
+        '
+        Me.TxtMoneda13.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda13.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda13.Location = New System.Drawing.Point(175, 80)
+        Me.TxtMoneda13.Name = "TxtMoneda13"
+        Me.TxtMoneda13.Size = New System.Drawing.Size(147, 20)
+        Me.TxtMoneda13.TabIndex = 4
+        Me.TxtMoneda13.Text = "TxtMoneda13"
+        Me.TxtMoneda13.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda13.TxtMonedaBase = "0"
+        Me.TxtMoneda13.TxtMonedaDecimales = Nothing
+        '
+        'btCancelar
+        '
+        Me.btCancelar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btCancelar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btCancelar.Location = New System.Drawing.Point(178, 223)
+        Me.btCancelar.Name = "btCancelar"
+        Me.btCancelar.Size = New System.Drawing.Size(144, 23)
+        Me.btCancelar.TabIndex = 6
+        Me.btCancelar.Text = "Cancelar"
+        '
+        'btAceptar
+        '
+        Me.btAceptar.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btAceptar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btAceptar.Location = New System.Drawing.Point(13, 223)
+        Me.btAceptar.Name = "btAceptar"
+        Me.btAceptar.Size = New System.Drawing.Size(166, 23)
+        Me.btAceptar.TabIndex = 5
+        Me.btAceptar.Text = "Aceptar"
+        '
+        'Label26
+        '
+        Me.Label26.Location = New System.Drawing.Point(76, 56)
+        Me.Label26.Name = "Label26"
+        Me.Label26.TabIndex = 11
+        Me.Label26.Text = "vencimiento"
+        Me.Label26.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label25
+        '
+        Me.Label25.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label25.Location = New System.Drawing.Point(210, 56)
+        Me.Label25.Name = "Label25"
+        Me.Label25.Size = New System.Drawing.Size(112, 23)
+        Me.Label25.TabIndex = 10
+        Me.Label25.Text = "importe"
+        Me.Label25.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label24
+        '
+        Me.Label24.Location = New System.Drawing.Point(13, 56)
+        Me.Label24.Name = "Label24"
+        Me.Label24.TabIndex = 6
+        Me.Label24.Text = "cuota"
+        Me.Label24.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'DgCuotas
+        '
+        Me.DgCuotas.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.DgCuotas.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.DgCuotas.CaptionText = "Cuota"
+        Me.DgCuotas.DataMember = ""
+        Me.DgCuotas.FlatMode = True
+        Me.DgCuotas.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.DgCuotas.Location = New System.Drawing.Point(13, 104)
+        Me.DgCuotas.Name = "DgCuotas"
+        Me.DgCuotas.RowHeadersVisible = False
+        Me.DgCuotas.Size = New System.Drawing.Size(309, 80)
+        Me.DgCuotas.TabIndex = 4
+        '
+        'Label23
+        '
+        Me.Label23.Location = New System.Drawing.Point(13, 8)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Size = New System.Drawing.Size(147, 23)
+        Me.Label23.TabIndex = 1
+        Me.Label23.Text = "Primer Vencimiento"
+        Me.Label23.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label22
+        '
+        Me.Label22.Location = New System.Drawing.Point(13, 32)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(147, 23)
+        Me.Label22.TabIndex = 0
+        Me.Label22.Text = "Cuotas"
+        Me.Label22.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'textfocus2
+        '
+        Me.textfocus2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.textfocus2.Location = New System.Drawing.Point(194, 144)
+        Me.textfocus2.Name = "textfocus2"
+        Me.textfocus2.Size = New System.Drawing.Size(72, 20)
+        Me.textfocus2.TabIndex = 2
+        Me.textfocus2.Text = "textfocus2"
+        '
+        'Label27
+        '
+        Me.Label27.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label27.Location = New System.Drawing.Point(18, 191)
+        Me.Label27.Name = "Label27"
+        Me.Label27.Size = New System.Drawing.Size(142, 23)
+        Me.Label27.TabIndex = 12
+        Me.Label27.Text = "total"
+        Me.Label27.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'RadioButton1
+        '
+        Me.RadioButton1.BackColor = System.Drawing.Color.Transparent
+        Me.RadioButton1.Enabled = False
+        Me.RadioButton1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.RadioButton1.Location = New System.Drawing.Point(8, 26)
+        Me.RadioButton1.Name = "RadioButton1"
+        Me.RadioButton1.Size = New System.Drawing.Size(144, 24)
+        Me.RadioButton1.TabIndex = 446
+        Me.RadioButton1.Text = "RadioButton1"
+        '
+        'GroupBox4
+        '
+        Me.GroupBox4.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.GroupBox4.BackColor = System.Drawing.Color.Transparent
+        Me.GroupBox4.Controls.Add(Me.RadioButton2)
+        Me.GroupBox4.Controls.Add(Me.RadioButton1)
+        Me.GroupBox4.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.GroupBox4.Location = New System.Drawing.Point(8, 504)
+        Me.GroupBox4.Name = "GroupBox4"
+        Me.GroupBox4.Size = New System.Drawing.Size(240, 64)
+        Me.GroupBox4.TabIndex = 445
+        Me.GroupBox4.TabStop = False
+        Me.GroupBox4.Text = "Modalidad de Pago"
+        '
+        'RadioButton2
+        '
+        Me.RadioButton2.BackColor = System.Drawing.Color.Transparent
+        Me.RadioButton2.Enabled = False
+        Me.RadioButton2.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.RadioButton2.Location = New System.Drawing.Point(120, 26)
+        Me.RadioButton2.Name = "RadioButton2"
+        Me.RadioButton2.Size = New System.Drawing.Size(152, 24)
+        Me.RadioButton2.TabIndex = 447
+        Me.RadioButton2.Text = "RadioButton2"
+        '
+        'Panel2
+        '
+        Me.Panel2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel2.BackColor = System.Drawing.Color.Transparent
+        Me.Panel2.Controls.Add(Me.cmdEliminar)
+        Me.Panel2.Controls.Add(Me.cmdCancelar)
+        Me.Panel2.Controls.Add(Me.cmdNuevo)
+        Me.Panel2.Controls.Add(Me.cmdGrabar)
+        Me.Panel2.Controls.Add(Me.cmdModificar)
+        Me.Panel2.Controls.Add(Me.cmdPrimero)
+        Me.Panel2.Controls.Add(Me.cmdBuscar)
+        Me.Panel2.Controls.Add(Me.cmdUltimo)
+        Me.Panel2.Controls.Add(Me.cmdSiguiente)
+        Me.Panel2.Controls.Add(Me.cmdAnterior)
+        Me.Panel2.Location = New System.Drawing.Point(712, 8)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(72, 170)
+        Me.Panel2.TabIndex = 0
+        '
+        'Label32
+        '
+        Me.Label32.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label32.BackColor = System.Drawing.Color.Transparent
+        Me.Label32.Location = New System.Drawing.Point(240, 448)
+        Me.Label32.Name = "Label32"
+        Me.Label32.Size = New System.Drawing.Size(504, 20)
+        Me.Label32.TabIndex = 521
+        Me.Label32.Text = "Label32"
+        '
+        'TextBox12
+        '
+        Me.TextBox12.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.TextBox12.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox12.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox12.Location = New System.Drawing.Point(144, 448)
+        Me.TextBox12.MaxLength = 9
+        Me.TextBox12.Name = "TextBox12"
+        Me.TextBox12.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox12.TabIndex = 517
+        Me.TextBox12.Text = "TEXTBOX12"
+        '
+        'TextBox11
+        '
+        Me.TextBox11.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.TextBox11.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox11.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox11.Location = New System.Drawing.Point(144, 424)
+        Me.TextBox11.MaxLength = 10
+        Me.TextBox11.Name = "TextBox11"
+        Me.TextBox11.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox11.TabIndex = 516
+        Me.TextBox11.Text = "TEXTBOX11"
+        '
+        'Label34
+        '
+        Me.Label34.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label34.BackColor = System.Drawing.Color.Transparent
+        Me.Label34.Location = New System.Drawing.Point(16, 448)
+        Me.Label34.Name = "Label34"
+        Me.Label34.Size = New System.Drawing.Size(120, 20)
+        Me.Label34.TabIndex = 520
+        Me.Label34.Text = "Label34"
+        Me.Label34.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label35
+        '
+        Me.Label35.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label35.BackColor = System.Drawing.Color.Transparent
+        Me.Label35.Location = New System.Drawing.Point(240, 424)
+        Me.Label35.Name = "Label35"
+        Me.Label35.Size = New System.Drawing.Size(504, 20)
+        Me.Label35.TabIndex = 519
+        Me.Label35.Text = "Label35"
+        '
+        'Label36
+        '
+        Me.Label36.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label36.BackColor = System.Drawing.Color.Transparent
+        Me.Label36.Location = New System.Drawing.Point(16, 424)
+        Me.Label36.Name = "Label36"
+        Me.Label36.Size = New System.Drawing.Size(120, 20)
+        Me.Label36.TabIndex = 518
+        Me.Label36.Text = "Label36"
+        Me.Label36.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Panel3
+        '
+        Me.Panel3.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel3.BackColor = System.Drawing.Color.Transparent
+        Me.Panel3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel3.Controls.Add(Me.TextBox15)
+        Me.Panel3.Controls.Add(Me.Label40)
+        Me.Panel3.Controls.Add(Me.pbEliminarOrdenCompra)
+        Me.Panel3.Controls.Add(Me.pbActualizarOrdenCompra)
+        Me.Panel3.Controls.Add(Me.Label37)
+        Me.Panel3.Controls.Add(Me.TextBox14)
+        Me.Panel3.Controls.Add(Me.cmdCancelarOrden)
+        Me.Panel3.Controls.Add(Me.cmdAceptarOrden)
+        Me.Panel3.Controls.Add(Me.dgOrdenCompra)
+        Me.Panel3.Location = New System.Drawing.Point(229, 168)
+        Me.Panel3.Name = "Panel3"
+        Me.Panel3.Size = New System.Drawing.Size(336, 255)
+        Me.Panel3.TabIndex = 525
+        '
+        'TextBox15
+        '
+        Me.TextBox15.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox15.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox15.Location = New System.Drawing.Point(120, 32)
+        Me.TextBox15.MaxLength = 25
+        Me.TextBox15.Name = "TextBox15"
+        Me.TextBox15.Size = New System.Drawing.Size(104, 20)
+        Me.TextBox15.TabIndex = 1
+        Me.TextBox15.Text = "TEXTBOX15"
+        '
+        'Label40
+        '
+        Me.Label40.Location = New System.Drawing.Point(13, 8)
+        Me.Label40.Name = "Label40"
+        Me.Label40.Size = New System.Drawing.Size(99, 23)
+        Me.Label40.TabIndex = 419
+        Me.Label40.Text = "Comprobante"
+        Me.Label40.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label37
+        '
+        Me.Label37.Location = New System.Drawing.Point(13, 32)
+        Me.Label37.Name = "Label37"
+        Me.Label37.Size = New System.Drawing.Size(99, 23)
+        Me.Label37.TabIndex = 19
+        Me.Label37.Text = "Nro Orden"
+        Me.Label37.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TextBox14
+        '
+        Me.TextBox14.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox14.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox14.Location = New System.Drawing.Point(120, 8)
+        Me.TextBox14.MaxLength = 5
+        Me.TextBox14.Name = "TextBox14"
+        Me.TextBox14.Size = New System.Drawing.Size(104, 20)
+        Me.TextBox14.TabIndex = 0
+        Me.TextBox14.Text = "TEXTBOX14"
+        '
+        'cmdCancelarOrden
+        '
+        Me.cmdCancelarOrden.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdCancelarOrden.BackColor = System.Drawing.Color.Transparent
+        Me.cmdCancelarOrden.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdCancelarOrden.Location = New System.Drawing.Point(178, 221)
+        Me.cmdCancelarOrden.Name = "cmdCancelarOrden"
+        Me.cmdCancelarOrden.Size = New System.Drawing.Size(144, 23)
+        Me.cmdCancelarOrden.TabIndex = 3
+        Me.cmdCancelarOrden.Text = "Cancelar"
+        '
+        'cmdAceptarOrden
+        '
+        Me.cmdAceptarOrden.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdAceptarOrden.BackColor = System.Drawing.Color.Transparent
+        Me.cmdAceptarOrden.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdAceptarOrden.Location = New System.Drawing.Point(13, 221)
+        Me.cmdAceptarOrden.Name = "cmdAceptarOrden"
+        Me.cmdAceptarOrden.Size = New System.Drawing.Size(166, 23)
+        Me.cmdAceptarOrden.TabIndex = 2
+        Me.cmdAceptarOrden.Text = "Aceptar"
+        '
+        'dgOrdenCompra
+        '
+        Me.dgOrdenCompra.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgOrdenCompra.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.dgOrdenCompra.CaptionText = "Orden de Compra"
+        Me.dgOrdenCompra.DataMember = ""
+        Me.dgOrdenCompra.FlatMode = True
+        Me.dgOrdenCompra.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.dgOrdenCompra.Location = New System.Drawing.Point(13, 64)
+        Me.dgOrdenCompra.Name = "dgOrdenCompra"
+        Me.dgOrdenCompra.PreferredColumnWidth = 7
+        Me.dgOrdenCompra.RowHeadersVisible = False
+        Me.dgOrdenCompra.Size = New System.Drawing.Size(309, 151)
+        Me.dgOrdenCompra.TabIndex = 5
+        '
+        'Panel4
+        '
+        Me.Panel4.BackColor = System.Drawing.Color.Transparent
+        Me.Panel4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel4.Controls.Add(Me.TxtMoneda40)
+        Me.Panel4.Controls.Add(Me.cmdCargarProductos)
+        Me.Panel4.Controls.Add(Me.Label82)
+        Me.Panel4.Controls.Add(Me.TextBox20)
+        Me.Panel4.Controls.Add(Me.Label80)
+        Me.Panel4.Controls.Add(Me.pbActualizarProducto)
+        Me.Panel4.Controls.Add(Me.pbEliminarProducto)
+        Me.Panel4.Controls.Add(Me.dgProductos)
+        Me.Panel4.Controls.Add(Me.TxtMoneda39)
+        Me.Panel4.Controls.Add(Me.FlatCheckBox1)
+        Me.Panel4.Controls.Add(Me.TxtMoneda21)
+        Me.Panel4.Controls.Add(Me.Label44)
+        Me.Panel4.Controls.Add(Me.Label42)
+        Me.Panel4.Controls.Add(Me.TxtMoneda18)
+        Me.Panel4.Controls.Add(Me.TextBox17)
+        Me.Panel4.Controls.Add(Me.Label39)
+        Me.Panel4.Controls.Add(Me.TextBox16)
+        Me.Panel4.Controls.Add(Me.Label38)
+        Me.Panel4.Controls.Add(Me.cmdCancelarGasto)
+        Me.Panel4.Controls.Add(Me.cmdAceptarGasto)
+        Me.Panel4.Controls.Add(Me.Label41)
+        Me.Panel4.Controls.Add(Me.pbActualizarGasto)
+        Me.Panel4.Controls.Add(Me.pbEliminarGasto)
+        Me.Panel4.Controls.Add(Me.Label79)
+        Me.Panel4.Controls.Add(Me.dgGastoCompra)
+        Me.Panel4.Controls.Add(Me.TxtMoneda19)
+        Me.Panel4.Controls.Add(Me.Label81)
+        Me.Panel4.Controls.Add(Me.Label45)
+        Me.Panel4.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel4.Location = New System.Drawing.Point(0, 0)
+        Me.Panel4.Name = "Panel4"
+        Me.Panel4.Size = New System.Drawing.Size(794, 576)
+        Me.Panel4.TabIndex = 526
+        '
+        'TxtMoneda40
+        '
+        Me.TxtMoneda40.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda40.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda40.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TxtMoneda40.Location = New System.Drawing.Point(440, 80)
+        Me.TxtMoneda40.Name = "TxtMoneda40"
+        Me.TxtMoneda40.Size = New System.Drawing.Size(48, 20)
+        Me.TxtMoneda40.TabIndex = 468
+        Me.TxtMoneda40.Text = "TXTM40"
+        Me.TxtMoneda40.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda40.TxtMonedaBase = "0"
+        Me.TxtMoneda40.TxtMonedaDecimales = Nothing
+        '
+        'Label82
+        '
+        Me.Label82.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label82.Location = New System.Drawing.Point(368, 80)
+        Me.Label82.Name = "Label82"
+        Me.Label82.Size = New System.Drawing.Size(72, 23)
+        Me.Label82.TabIndex = 465
+        Me.Label82.Text = "Porcentaje%"
+        Me.Label82.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TextBox20
+        '
+        Me.TextBox20.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox20.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox20.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox20.Location = New System.Drawing.Point(440, 32)
+        Me.TextBox20.MaxLength = 5
+        Me.TextBox20.Name = "TextBox20"
+        Me.TextBox20.ReadOnly = True
+        Me.TextBox20.Size = New System.Drawing.Size(160, 20)
+        Me.TextBox20.TabIndex = 463
+        Me.TextBox20.Text = "TEXTBOX20"
+        '
+        'Label80
+        '
+        Me.Label80.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label80.Location = New System.Drawing.Point(368, 32)
+        Me.Label80.Name = "Label80"
+        Me.Label80.Size = New System.Drawing.Size(72, 23)
+        Me.Label80.TabIndex = 462
+        Me.Label80.Text = "Producto"
+        Me.Label80.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'dgProductos
+        '
+        Me.dgProductos.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgProductos.BackgroundColor = System.Drawing.SystemColors.Control
+        Me.dgProductos.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.dgProductos.CaptionText = "Productos"
+        Me.dgProductos.DataMember = ""
+        Me.dgProductos.FlatMode = True
+        Me.dgProductos.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.dgProductos.Location = New System.Drawing.Point(368, 122)
+        Me.dgProductos.Name = "dgProductos"
+        Me.dgProductos.RowHeadersVisible = False
+        Me.dgProductos.Size = New System.Drawing.Size(408, 393)
+        Me.dgProductos.TabIndex = 459
+        '
+        'TxtMoneda39
+        '
+        Me.TxtMoneda39.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda39.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda39.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TxtMoneda39.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtMoneda39.Location = New System.Drawing.Point(200, 518)
+        Me.TxtMoneda39.Name = "TxtMoneda39"
+        Me.TxtMoneda39.ReadOnly = True
+        Me.TxtMoneda39.Size = New System.Drawing.Size(160, 22)
+        Me.TxtMoneda39.TabIndex = 457
+        Me.TxtMoneda39.Text = "TXTMONEDA39"
+        Me.TxtMoneda39.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda39.TxtMonedaBase = "0"
+        Me.TxtMoneda39.TxtMonedaDecimales = Nothing
+        '
+        'FlatCheckBox1
+        '
+        Me.FlatCheckBox1.BackColor = System.Drawing.Color.Transparent
+        Me.FlatCheckBox1.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.FlatCheckBox1.Location = New System.Drawing.Point(13, 104)
+        Me.FlatCheckBox1.Name = "FlatCheckBox1"
+        Me.FlatCheckBox1.Size = New System.Drawing.Size(94, 16)
+        Me.FlatCheckBox1.TabIndex = 456
+        Me.FlatCheckBox1.Text = "Afecta Costo"
+        '
+        'TxtMoneda21
+        '
+        Me.TxtMoneda21.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda21.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TxtMoneda21.Location = New System.Drawing.Point(96, 80)
+        Me.TxtMoneda21.Name = "TxtMoneda21"
+        Me.TxtMoneda21.TabIndex = 3
+        Me.TxtMoneda21.Text = "TXTMONEDA21"
+        Me.TxtMoneda21.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda21.TxtMonedaBase = "0"
+        Me.TxtMoneda21.TxtMonedaDecimales = Nothing
+        '
+        'Label44
+        '
+        Me.Label44.BackColor = System.Drawing.Color.Transparent
+        Me.Label44.Location = New System.Drawing.Point(13, 80)
+        Me.Label44.Name = "Label44"
+        Me.Label44.Size = New System.Drawing.Size(72, 23)
+        Me.Label44.TabIndex = 453
+        Me.Label44.Text = "Importe"
+        Me.Label44.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label42
+        '
+        Me.Label42.BackColor = System.Drawing.Color.Transparent
+        Me.Label42.Location = New System.Drawing.Point(13, 56)
+        Me.Label42.Name = "Label42"
+        Me.Label42.Size = New System.Drawing.Size(72, 23)
+        Me.Label42.TabIndex = 449
+        Me.Label42.Text = "Cotización"
+        Me.Label42.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TxtMoneda18
+        '
+        Me.TxtMoneda18.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda18.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TxtMoneda18.Location = New System.Drawing.Point(96, 56)
+        Me.TxtMoneda18.Name = "TxtMoneda18"
+        Me.TxtMoneda18.TabIndex = 2
+        Me.TxtMoneda18.Text = "TXTMONEDA18"
+        Me.TxtMoneda18.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda18.TxtMonedaBase = "0"
+        Me.TxtMoneda18.TxtMonedaDecimales = Nothing
+        '
+        'TextBox17
+        '
+        Me.TextBox17.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox17.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox17.Location = New System.Drawing.Point(96, 32)
+        Me.TextBox17.MaxLength = 5
+        Me.TextBox17.Name = "TextBox17"
+        Me.TextBox17.Size = New System.Drawing.Size(56, 20)
+        Me.TextBox17.TabIndex = 1
+        Me.TextBox17.Text = "TEXTBOX6"
+        '
+        'Label39
+        '
+        Me.Label39.BackColor = System.Drawing.Color.Transparent
+        Me.Label39.Location = New System.Drawing.Point(13, 32)
+        Me.Label39.Name = "Label39"
+        Me.Label39.Size = New System.Drawing.Size(72, 23)
+        Me.Label39.TabIndex = 421
+        Me.Label39.Text = "Moneda"
+        Me.Label39.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TextBox16
+        '
+        Me.TextBox16.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox16.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox16.Location = New System.Drawing.Point(96, 8)
+        Me.TextBox16.MaxLength = 5
+        Me.TextBox16.Name = "TextBox16"
+        Me.TextBox16.Size = New System.Drawing.Size(56, 20)
+        Me.TextBox16.TabIndex = 0
+        Me.TextBox16.Text = "TEXTBOX16"
+        '
+        'Label38
+        '
+        Me.Label38.Location = New System.Drawing.Point(13, 8)
+        Me.Label38.Name = "Label38"
+        Me.Label38.Size = New System.Drawing.Size(72, 23)
+        Me.Label38.TabIndex = 19
+        Me.Label38.Text = "Gasto"
+        Me.Label38.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'cmdCancelarGasto
+        '
+        Me.cmdCancelarGasto.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdCancelarGasto.BackColor = System.Drawing.Color.Transparent
+        Me.cmdCancelarGasto.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdCancelarGasto.Location = New System.Drawing.Point(368, 545)
+        Me.cmdCancelarGasto.Name = "cmdCancelarGasto"
+        Me.cmdCancelarGasto.Size = New System.Drawing.Size(408, 23)
+        Me.cmdCancelarGasto.TabIndex = 3
+        Me.cmdCancelarGasto.Text = "Cancelar"
+        '
+        'cmdAceptarGasto
+        '
+        Me.cmdAceptarGasto.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdAceptarGasto.BackColor = System.Drawing.Color.Transparent
+        Me.cmdAceptarGasto.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdAceptarGasto.Location = New System.Drawing.Point(13, 545)
+        Me.cmdAceptarGasto.Name = "cmdAceptarGasto"
+        Me.cmdAceptarGasto.Size = New System.Drawing.Size(347, 23)
+        Me.cmdAceptarGasto.TabIndex = 4
+        Me.cmdAceptarGasto.Text = "Aceptar"
+        '
+        'Label41
+        '
+        Me.Label41.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label41.BackColor = System.Drawing.Color.Transparent
+        Me.Label41.Location = New System.Drawing.Point(160, 8)
+        Me.Label41.Name = "Label41"
+        Me.Label41.Size = New System.Drawing.Size(618, 23)
+        Me.Label41.TabIndex = 423
+        Me.Label41.Text = "Label41"
+        Me.Label41.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label79
+        '
+        Me.Label79.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label79.BackColor = System.Drawing.Color.Transparent
+        Me.Label79.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label79.Location = New System.Drawing.Point(64, 519)
+        Me.Label79.Name = "Label79"
+        Me.Label79.Size = New System.Drawing.Size(128, 23)
+        Me.Label79.TabIndex = 458
+        Me.Label79.Text = "Total Gasto"
+        Me.Label79.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'dgGastoCompra
+        '
+        Me.dgGastoCompra.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgGastoCompra.BackgroundColor = System.Drawing.SystemColors.Control
+        Me.dgGastoCompra.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.dgGastoCompra.CaptionText = "Gastos"
+        Me.dgGastoCompra.DataMember = ""
+        Me.dgGastoCompra.FlatMode = True
+        Me.dgGastoCompra.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.dgGastoCompra.Location = New System.Drawing.Point(13, 122)
+        Me.dgGastoCompra.Name = "dgGastoCompra"
+        Me.dgGastoCompra.RowHeadersVisible = False
+        Me.dgGastoCompra.Size = New System.Drawing.Size(347, 393)
+        Me.dgGastoCompra.TabIndex = 5
+        '
+        'TxtMoneda19
+        '
+        Me.TxtMoneda19.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda19.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TxtMoneda19.Location = New System.Drawing.Point(13, 136)
+        Me.TxtMoneda19.Name = "TxtMoneda19"
+        Me.TxtMoneda19.Size = New System.Drawing.Size(120, 20)
+        Me.TxtMoneda19.TabIndex = 452
+        Me.TxtMoneda19.Text = "TXTMONEDA19"
+        Me.TxtMoneda19.TxtMonedaBase = "0"
+        Me.TxtMoneda19.TxtMonedaDecimales = Nothing
+        '
+        'Label81
+        '
+        Me.Label81.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label81.BackColor = System.Drawing.Color.Transparent
+        Me.Label81.Location = New System.Drawing.Point(368, 56)
+        Me.Label81.Name = "Label81"
+        Me.Label81.Size = New System.Drawing.Size(448, 23)
+        Me.Label81.TabIndex = 464
+        Me.Label81.Text = "Label81"
+        Me.Label81.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label45
+        '
+        Me.Label45.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label45.BackColor = System.Drawing.Color.Transparent
+        Me.Label45.Location = New System.Drawing.Point(160, 32)
+        Me.Label45.Name = "Label45"
+        Me.Label45.Size = New System.Drawing.Size(618, 23)
+        Me.Label45.TabIndex = 455
+        Me.Label45.Text = "Label45"
+        Me.Label45.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Panel5
+        '
+        Me.Panel5.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel5.BackColor = System.Drawing.Color.Transparent
+        Me.Panel5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel5.Controls.Add(Me.Label48)
+        Me.Panel5.Controls.Add(Me.TxtMoneda22)
+        Me.Panel5.Controls.Add(Me.TextBox18)
+        Me.Panel5.Controls.Add(Me.Label46)
+        Me.Panel5.Controls.Add(Me.pbEliminarPorcentaje)
+        Me.Panel5.Controls.Add(Me.pbActualizarPorcentaje)
+        Me.Panel5.Controls.Add(Me.Label47)
+        Me.Panel5.Controls.Add(Me.cmdCancelarPorcentaje)
+        Me.Panel5.Controls.Add(Me.cmdAceptarPorcentaje)
+        Me.Panel5.Controls.Add(Me.dgPorcentajePrecio)
+        Me.Panel5.Location = New System.Drawing.Point(229, 168)
+        Me.Panel5.Name = "Panel5"
+        Me.Panel5.Size = New System.Drawing.Size(336, 255)
+        Me.Panel5.TabIndex = 527
+        '
+        'Label48
+        '
+        Me.Label48.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label48.BackColor = System.Drawing.Color.Transparent
+        Me.Label48.Location = New System.Drawing.Point(184, 8)
+        Me.Label48.Name = "Label48"
+        Me.Label48.Size = New System.Drawing.Size(240, 23)
+        Me.Label48.TabIndex = 452
+        Me.Label48.Text = "Label48"
+        Me.Label48.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TxtMoneda22
+        '
+        Me.TxtMoneda22.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda22.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TxtMoneda22.Location = New System.Drawing.Point(120, 32)
+        Me.TxtMoneda22.Name = "TxtMoneda22"
+        Me.TxtMoneda22.TabIndex = 1
+        Me.TxtMoneda22.Text = "TXTMONEDA22"
+        Me.TxtMoneda22.TxtMonedaBase = "0"
+        Me.TxtMoneda22.TxtMonedaDecimales = Nothing
+        '
+        'TextBox18
+        '
+        Me.TextBox18.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox18.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox18.Location = New System.Drawing.Point(120, 8)
+        Me.TextBox18.MaxLength = 5
+        Me.TextBox18.Name = "TextBox18"
+        Me.TextBox18.Size = New System.Drawing.Size(56, 20)
+        Me.TextBox18.TabIndex = 0
+        Me.TextBox18.Text = "TEXTBOX18"
+        '
+        'Label46
+        '
+        Me.Label46.Location = New System.Drawing.Point(13, 8)
+        Me.Label46.Name = "Label46"
+        Me.Label46.Size = New System.Drawing.Size(99, 23)
+        Me.Label46.TabIndex = 419
+        Me.Label46.Text = "Tipo de Cliente"
+        Me.Label46.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label47
+        '
+        Me.Label47.Location = New System.Drawing.Point(13, 32)
+        Me.Label47.Name = "Label47"
+        Me.Label47.Size = New System.Drawing.Size(99, 23)
+        Me.Label47.TabIndex = 19
+        Me.Label47.Text = "Porcentaje"
+        Me.Label47.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'cmdCancelarPorcentaje
+        '
+        Me.cmdCancelarPorcentaje.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdCancelarPorcentaje.BackColor = System.Drawing.Color.Transparent
+        Me.cmdCancelarPorcentaje.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdCancelarPorcentaje.Location = New System.Drawing.Point(178, 223)
+        Me.cmdCancelarPorcentaje.Name = "cmdCancelarPorcentaje"
+        Me.cmdCancelarPorcentaje.Size = New System.Drawing.Size(144, 23)
+        Me.cmdCancelarPorcentaje.TabIndex = 3
+        Me.cmdCancelarPorcentaje.Text = "Cancelar"
+        '
+        'cmdAceptarPorcentaje
+        '
+        Me.cmdAceptarPorcentaje.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdAceptarPorcentaje.BackColor = System.Drawing.Color.Transparent
+        Me.cmdAceptarPorcentaje.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdAceptarPorcentaje.Location = New System.Drawing.Point(13, 223)
+        Me.cmdAceptarPorcentaje.Name = "cmdAceptarPorcentaje"
+        Me.cmdAceptarPorcentaje.Size = New System.Drawing.Size(166, 23)
+        Me.cmdAceptarPorcentaje.TabIndex = 2
+        Me.cmdAceptarPorcentaje.Text = "Aceptar"
+        '
+        'dgPorcentajePrecio
+        '
+        Me.dgPorcentajePrecio.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgPorcentajePrecio.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.dgPorcentajePrecio.CaptionText = "Porcentaje de Precio"
+        Me.dgPorcentajePrecio.DataMember = ""
+        Me.dgPorcentajePrecio.FlatMode = True
+        Me.dgPorcentajePrecio.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.dgPorcentajePrecio.Location = New System.Drawing.Point(13, 64)
+        Me.dgPorcentajePrecio.Name = "dgPorcentajePrecio"
+        Me.dgPorcentajePrecio.RowHeadersVisible = False
+        Me.dgPorcentajePrecio.Size = New System.Drawing.Size(309, 151)
+        Me.dgPorcentajePrecio.TabIndex = 5
+        '
+        'TxtMoneda28
+        '
+        Me.TxtMoneda28.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda28.Location = New System.Drawing.Point(352, 304)
+        Me.TxtMoneda28.Name = "TxtMoneda28"
+        Me.TxtMoneda28.Size = New System.Drawing.Size(160, 20)
+        Me.TxtMoneda28.TabIndex = 539
+        Me.TxtMoneda28.Text = "TxtMoneda28_COSTOPPMAESTRO"
+        Me.TxtMoneda28.TxtMonedaBase = "0"
+        Me.TxtMoneda28.TxtMonedaDecimales = Nothing
+        '
+        'Label57
+        '
+        Me.Label57.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label57.BackColor = System.Drawing.Color.Transparent
+        Me.Label57.Location = New System.Drawing.Point(256, 120)
+        Me.Label57.Name = "Label57"
+        Me.Label57.Size = New System.Drawing.Size(112, 23)
+        Me.Label57.TabIndex = 541
+        Me.Label57.Text = "Orden de Pago N°"
+        Me.Label57.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox23
+        '
+        Me.TextBox23.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox23.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox23.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox23.Location = New System.Drawing.Point(376, 120)
+        Me.TextBox23.Name = "TextBox23"
+        Me.TextBox23.Size = New System.Drawing.Size(104, 20)
+        Me.TextBox23.TabIndex = 11
+        Me.TextBox23.Text = "TEXTBOX23"
+        '
+        'Label58
+        '
+        Me.Label58.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label58.BackColor = System.Drawing.Color.Transparent
+        Me.Label58.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label58.Location = New System.Drawing.Point(416, 520)
+        Me.Label58.Name = "Label58"
+        Me.Label58.Size = New System.Drawing.Size(184, 23)
+        Me.Label58.TabIndex = 543
+        Me.Label58.Text = "Total Orden de Pago"
+        Me.Label58.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'WinPopup1
+        '
+        Me.WinPopup1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.WinPopup1.BackColor = System.Drawing.SystemColors.ActiveCaption
+        Me.WinPopup1.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.WinPopup1.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.WinPopup1.Location = New System.Drawing.Point(552, 464)
+        Me.WinPopup1.Name = "WinPopup1"
+        Me.WinPopup1.Size = New System.Drawing.Size(230, 100)
+        Me.WinPopup1.TabIndex = 578
+        Me.WinPopup1.Visible = False
+        Me.WinPopup1.WinPopupAutoHide = False
+        Me.WinPopup1.WinPopupAutoShow = False
+        Me.WinPopup1.WinPopupGosth = False
+        Me.WinPopup1.WinPopupGosthSpeed = 25
+        '
+        'TxtMoneda29
+        '
+        Me.TxtMoneda29.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda29.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda29.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtMoneda29.Location = New System.Drawing.Point(613, 520)
+        Me.TxtMoneda29.Name = "TxtMoneda29"
+        Me.TxtMoneda29.ReadOnly = True
+        Me.TxtMoneda29.Size = New System.Drawing.Size(147, 20)
+        Me.TxtMoneda29.TabIndex = 544
+        Me.TxtMoneda29.Text = "TxtMoneda29"
+        Me.TxtMoneda29.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda29.TxtMonedaBase = "0"
+        Me.TxtMoneda29.TxtMonedaDecimales = Nothing
+        '
+        'LinkLabel1
+        '
+        Me.LinkLabel1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.LinkLabel1.BackColor = System.Drawing.Color.Transparent
+        Me.LinkLabel1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LinkLabel1.ForeColor = System.Drawing.Color.Blue
+        Me.LinkLabel1.Location = New System.Drawing.Point(256, 504)
+        Me.LinkLabel1.Name = "LinkLabel1"
+        Me.LinkLabel1.Size = New System.Drawing.Size(160, 23)
+        Me.LinkLabel1.TabIndex = 579
+        Me.LinkLabel1.TabStop = True
+        Me.LinkLabel1.Text = "Alt + O - Orden de Compra"
+        Me.LinkLabel1.VisitedLinkColor = System.Drawing.Color.Blue
+        '
+        'LinkLabel2
+        '
+        Me.LinkLabel2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.LinkLabel2.BackColor = System.Drawing.Color.Transparent
+        Me.LinkLabel2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LinkLabel2.ForeColor = System.Drawing.Color.Blue
+        Me.LinkLabel2.Location = New System.Drawing.Point(256, 520)
+        Me.LinkLabel2.Name = "LinkLabel2"
+        Me.LinkLabel2.Size = New System.Drawing.Size(216, 23)
+        Me.LinkLabel2.TabIndex = 580
+        Me.LinkLabel2.TabStop = True
+        Me.LinkLabel2.Text = "Alt + C - Gasto de Compra"
+        Me.LinkLabel2.VisitedLinkColor = System.Drawing.Color.Blue
+        '
+        'LinkLabel3
+        '
+        Me.LinkLabel3.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.LinkLabel3.BackColor = System.Drawing.Color.Transparent
+        Me.LinkLabel3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LinkLabel3.ForeColor = System.Drawing.Color.Blue
+        Me.LinkLabel3.Location = New System.Drawing.Point(256, 536)
+        Me.LinkLabel3.Name = "LinkLabel3"
+        Me.LinkLabel3.Size = New System.Drawing.Size(168, 23)
+        Me.LinkLabel3.TabIndex = 581
+        Me.LinkLabel3.TabStop = True
+        Me.LinkLabel3.Text = "Alt + P - Porcentaje de Precio"
+        Me.LinkLabel3.VisitedLinkColor = System.Drawing.Color.Blue
+        '
+        'Label33
+        '
+        Me.Label33.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label33.BackColor = System.Drawing.Color.Transparent
+        Me.Label33.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label33.Location = New System.Drawing.Point(240, 424)
+        Me.Label33.Name = "Label33"
+        Me.Label33.Size = New System.Drawing.Size(216, 23)
+        Me.Label33.TabIndex = 488
+        Me.Label33.Text = "Total Exenta/Gravada"
+        Me.Label33.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtMoneda26
+        '
+        Me.TxtMoneda26.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda26.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda26.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtMoneda26.Location = New System.Drawing.Point(613, 496)
+        Me.TxtMoneda26.Name = "TxtMoneda26"
+        Me.TxtMoneda26.ReadOnly = True
+        Me.TxtMoneda26.Size = New System.Drawing.Size(147, 20)
+        Me.TxtMoneda26.TabIndex = 582
+        Me.TxtMoneda26.Text = "TxtMoneda26"
+        Me.TxtMoneda26.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda26.TxtMonedaBase = "0"
+        Me.TxtMoneda26.TxtMonedaDecimales = Nothing
+        '
+        'Label7
+        '
+        Me.Label7.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label7.BackColor = System.Drawing.Color.Transparent
+        Me.Label7.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label7.Location = New System.Drawing.Point(392, 496)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(208, 23)
+        Me.Label7.TabIndex = 583
+        Me.Label7.Text = "Total Descuento"
+        Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtMoneda30
+        '
+        Me.TxtMoneda30.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda30.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda30.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtMoneda30.Location = New System.Drawing.Point(467, 472)
+        Me.TxtMoneda30.Name = "TxtMoneda30"
+        Me.TxtMoneda30.ReadOnly = True
+        Me.TxtMoneda30.Size = New System.Drawing.Size(88, 20)
+        Me.TxtMoneda30.TabIndex = 584
+        Me.TxtMoneda30.Text = "TxtMoneda30"
+        Me.TxtMoneda30.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda30.TxtMonedaBase = "0"
+        Me.TxtMoneda30.TxtMonedaDecimales = Nothing
+        '
+        'Label9
+        '
+        Me.Label9.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label9.BackColor = System.Drawing.Color.Transparent
+        Me.Label9.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label9.Location = New System.Drawing.Point(416, 472)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(48, 23)
+        Me.Label9.TabIndex = 585
+        Me.Label9.Text = "10%"
+        Me.Label9.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtMoneda31
+        '
+        Me.TxtMoneda31.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda31.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda31.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtMoneda31.Location = New System.Drawing.Point(336, 472)
+        Me.TxtMoneda31.Name = "TxtMoneda31"
+        Me.TxtMoneda31.ReadOnly = True
+        Me.TxtMoneda31.Size = New System.Drawing.Size(88, 20)
+        Me.TxtMoneda31.TabIndex = 586
+        Me.TxtMoneda31.Text = "TxtMoneda31"
+        Me.TxtMoneda31.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda31.TxtMonedaBase = "0"
+        Me.TxtMoneda31.TxtMonedaDecimales = Nothing
+        '
+        'Label14
+        '
+        Me.Label14.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label14.BackColor = System.Drawing.Color.Transparent
+        Me.Label14.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label14.Location = New System.Drawing.Point(288, 472)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(40, 23)
+        Me.Label14.TabIndex = 587
+        Me.Label14.Text = "5%"
+        Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtMoneda33
+        '
+        Me.TxtMoneda33.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda33.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda33.Location = New System.Drawing.Point(632, 512)
+        Me.TxtMoneda33.Name = "TxtMoneda33"
+        Me.TxtMoneda33.ReadOnly = True
+        Me.TxtMoneda33.Size = New System.Drawing.Size(152, 20)
+        Me.TxtMoneda33.TabIndex = 461
+        Me.TxtMoneda33.Text = "TxtMoneda33"
+        Me.TxtMoneda33.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda33.TxtMonedaBase = "0"
+        Me.TxtMoneda33.TxtMonedaDecimales = Nothing
+        '
+        'btCancelarFp
+        '
+        Me.btCancelarFp.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btCancelarFp.BackColor = System.Drawing.Color.Transparent
+        Me.btCancelarFp.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btCancelarFp.Location = New System.Drawing.Point(434, 544)
+        Me.btCancelarFp.Name = "btCancelarFp"
+        Me.btCancelarFp.Size = New System.Drawing.Size(350, 23)
+        Me.btCancelarFp.TabIndex = 6
+        Me.btCancelarFp.Text = "Cancelar"
+        '
+        'btAceptarFp
+        '
+        Me.btAceptarFp.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btAceptarFp.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btAceptarFp.Location = New System.Drawing.Point(9, 544)
+        Me.btAceptarFp.Name = "btAceptarFp"
+        Me.btAceptarFp.Size = New System.Drawing.Size(426, 23)
+        Me.btAceptarFp.TabIndex = 5
+        Me.btAceptarFp.Text = "Aceptar"
+        '
+        'LinkLabel4
+        '
+        Me.LinkLabel4.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.LinkLabel4.BackColor = System.Drawing.Color.Transparent
+        Me.LinkLabel4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LinkLabel4.ForeColor = System.Drawing.Color.Blue
+        Me.LinkLabel4.Location = New System.Drawing.Point(256, 552)
+        Me.LinkLabel4.Name = "LinkLabel4"
+        Me.LinkLabel4.Size = New System.Drawing.Size(176, 23)
+        Me.LinkLabel4.TabIndex = 589
+        Me.LinkLabel4.TabStop = True
+        Me.LinkLabel4.Text = "Alt + F - Forma de Pago"
+        Me.LinkLabel4.VisitedLinkColor = System.Drawing.Color.Blue
+        '
+        'Panel6
+        '
+        Me.Panel6.BackColor = System.Drawing.Color.Transparent
+        Me.Panel6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel6.Controls.Add(Me.Label73)
+        Me.Panel6.Controls.Add(Me.Label74)
+        Me.Panel6.Controls.Add(Me.Label75)
+        Me.Panel6.Controls.Add(Me.Label76)
+        Me.Panel6.Controls.Add(Me.Label77)
+        Me.Panel6.Controls.Add(Me.Label78)
+        Me.Panel6.Controls.Add(Me.TabControl1)
+        Me.Panel6.Controls.Add(Me.TxtMoneda33)
+        Me.Panel6.Controls.Add(Me.btAceptarFp)
+        Me.Panel6.Controls.Add(Me.btCancelarFp)
+        Me.Panel6.Controls.Add(Me.TxtMoneda37)
+        Me.Panel6.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel6.Location = New System.Drawing.Point(0, 0)
+        Me.Panel6.Name = "Panel6"
+        Me.Panel6.Size = New System.Drawing.Size(794, 576)
+        Me.Panel6.TabIndex = 466
+        '
+        'Label73
+        '
+        Me.Label73.BackColor = System.Drawing.Color.Transparent
+        Me.Label73.Font = New System.Drawing.Font("Microsoft Sans Serif", 20.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label73.ForeColor = System.Drawing.Color.IndianRed
+        Me.Label73.Location = New System.Drawing.Point(368, 128)
+        Me.Label73.Name = "Label73"
+        Me.Label73.Size = New System.Drawing.Size(408, 48)
+        Me.Label73.TabIndex = 479
+        Me.Label73.Text = "Label73"
+        Me.Label73.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label74
+        '
+        Me.Label74.BackColor = System.Drawing.Color.Transparent
+        Me.Label74.Font = New System.Drawing.Font("Microsoft Sans Serif", 20.25!, CType((System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Underline), System.Drawing.FontStyle), System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label74.ForeColor = System.Drawing.Color.Black
+        Me.Label74.Location = New System.Drawing.Point(368, 80)
+        Me.Label74.Name = "Label74"
+        Me.Label74.Size = New System.Drawing.Size(408, 48)
+        Me.Label74.TabIndex = 478
+        Me.Label74.Text = "Label74"
+        Me.Label74.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label75
+        '
+        Me.Label75.BackColor = System.Drawing.Color.Transparent
+        Me.Label75.Font = New System.Drawing.Font("Microsoft Sans Serif", 20.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label75.ForeColor = System.Drawing.Color.Black
+        Me.Label75.Location = New System.Drawing.Point(368, 32)
+        Me.Label75.Name = "Label75"
+        Me.Label75.Size = New System.Drawing.Size(408, 48)
+        Me.Label75.TabIndex = 477
+        Me.Label75.Text = "Label75"
+        Me.Label75.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label76
+        '
+        Me.Label76.BackColor = System.Drawing.Color.Transparent
+        Me.Label76.Font = New System.Drawing.Font("Microsoft Sans Serif", 20.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label76.ForeColor = System.Drawing.Color.IndianRed
+        Me.Label76.Location = New System.Drawing.Point(8, 128)
+        Me.Label76.Name = "Label76"
+        Me.Label76.Size = New System.Drawing.Size(384, 48)
+        Me.Label76.TabIndex = 476
+        Me.Label76.Text = "Vuelto"
+        Me.Label76.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label77
+        '
+        Me.Label77.BackColor = System.Drawing.Color.Transparent
+        Me.Label77.Font = New System.Drawing.Font("Microsoft Sans Serif", 20.25!, CType((System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Underline), System.Drawing.FontStyle), System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label77.ForeColor = System.Drawing.Color.Black
+        Me.Label77.Location = New System.Drawing.Point(8, 80)
+        Me.Label77.Name = "Label77"
+        Me.Label77.Size = New System.Drawing.Size(384, 48)
+        Me.Label77.TabIndex = 475
+        Me.Label77.Text = "Total Pagado"
+        Me.Label77.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label78
+        '
+        Me.Label78.BackColor = System.Drawing.Color.Transparent
+        Me.Label78.Font = New System.Drawing.Font("Microsoft Sans Serif", 20.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label78.ForeColor = System.Drawing.Color.Black
+        Me.Label78.Location = New System.Drawing.Point(8, 32)
+        Me.Label78.Name = "Label78"
+        Me.Label78.Size = New System.Drawing.Size(384, 48)
+        Me.Label78.TabIndex = 474
+        Me.Label78.Text = "Total Factura"
+        Me.Label78.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TabControl1
+        '
+        Me.TabControl1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TabControl1.Controls.Add(Me.TabPage2)
+        Me.TabControl1.Controls.Add(Me.TabPage3)
+        Me.TabControl1.Controls.Add(Me.TabPage4)
+        Me.TabControl1.Controls.Add(Me.TabPage5)
+        Me.TabControl1.HotTrack = True
+        Me.TabControl1.Location = New System.Drawing.Point(8, 184)
+        Me.TabControl1.Name = "TabControl1"
+        Me.TabControl1.SelectedIndex = 0
+        Me.TabControl1.Size = New System.Drawing.Size(776, 352)
+        Me.TabControl1.TabIndex = 7
+        '
+        'TabPage2
+        '
+        Me.TabPage2.Controls.Add(Me.dgFormaPago)
+        Me.TabPage2.Controls.Add(Me.TxtMoneda32)
+        Me.TabPage2.Controls.Add(Me.Label52)
+        Me.TabPage2.Controls.Add(Me.TxtMoneda35)
+        Me.TabPage2.Controls.Add(Me.TxtMoneda36)
+        Me.TabPage2.Controls.Add(Me.Label53)
+        Me.TabPage2.Controls.Add(Me.cmdAceptaFormaPago)
+        Me.TabPage2.Controls.Add(Me.cmdEliminaFormaPago)
+        Me.TabPage2.Controls.Add(Me.Label56)
+        Me.TabPage2.Controls.Add(Me.TextBox5)
+        Me.TabPage2.Controls.Add(Me.TextBox24)
+        Me.TabPage2.Controls.Add(Me.Label59)
+        Me.TabPage2.Controls.Add(Me.tabIndex3)
+        Me.TabPage2.Controls.Add(Me.Label55)
+        Me.TabPage2.Controls.Add(Me.Label60)
+        Me.TabPage2.Controls.Add(Me.TxtMoneda34)
+        Me.TabPage2.Location = New System.Drawing.Point(4, 22)
+        Me.TabPage2.Name = "TabPage2"
+        Me.TabPage2.Size = New System.Drawing.Size(768, 326)
+        Me.TabPage2.TabIndex = 1
+        Me.TabPage2.Text = "Formas de Pago"
+        '
+        'dgFormaPago
+        '
+        Me.dgFormaPago.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgFormaPago.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.dgFormaPago.CaptionText = "Forma de Pago"
+        Me.dgFormaPago.DataMember = ""
+        Me.dgFormaPago.FlatMode = True
+        Me.dgFormaPago.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.dgFormaPago.Location = New System.Drawing.Point(8, 120)
+        Me.dgFormaPago.Name = "dgFormaPago"
+        Me.dgFormaPago.Size = New System.Drawing.Size(751, 192)
+        Me.dgFormaPago.TabIndex = 82
+        Me.dgFormaPago.TabStop = False
+        '
+        'TxtMoneda32
+        '
+        Me.TxtMoneda32.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda32.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtMoneda32.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TxtMoneda32.Location = New System.Drawing.Point(120, 80)
+        Me.TxtMoneda32.MaxLength = 9
+        Me.TxtMoneda32.Name = "TxtMoneda32"
+        Me.TxtMoneda32.Size = New System.Drawing.Size(184, 26)
+        Me.TxtMoneda32.TabIndex = 9
+        Me.TxtMoneda32.Text = "TxtMoneda32"
+        Me.TxtMoneda32.TxtMonedaBase = "0"
+        Me.TxtMoneda32.TxtMonedaDecimales = Nothing
+        '
+        'Label52
+        '
+        Me.Label52.BackColor = System.Drawing.Color.Transparent
+        Me.Label52.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label52.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label52.Location = New System.Drawing.Point(8, 83)
+        Me.Label52.Name = "Label52"
+        Me.Label52.Size = New System.Drawing.Size(104, 20)
+        Me.Label52.TabIndex = 133
+        Me.Label52.Text = "Label52"
+        Me.Label52.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtMoneda35
+        '
+        Me.TxtMoneda35.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda35.Location = New System.Drawing.Point(8, 144)
+        Me.TxtMoneda35.MaxLength = 9
+        Me.TxtMoneda35.Name = "TxtMoneda35"
+        Me.TxtMoneda35.ReadOnly = True
+        Me.TxtMoneda35.Size = New System.Drawing.Size(136, 20)
+        Me.TxtMoneda35.TabIndex = 8
+        Me.TxtMoneda35.Text = "TxtMoneda29"
+        Me.TxtMoneda35.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda35.TxtMonedaBase = "0"
+        Me.TxtMoneda35.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda36
+        '
+        Me.TxtMoneda36.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda36.Location = New System.Drawing.Point(120, 56)
+        Me.TxtMoneda36.MaxLength = 9
+        Me.TxtMoneda36.Name = "TxtMoneda36"
+        Me.TxtMoneda36.ReadOnly = True
+        Me.TxtMoneda36.Size = New System.Drawing.Size(112, 20)
+        Me.TxtMoneda36.TabIndex = 7
+        Me.TxtMoneda36.Text = "TxtMoneda36"
+        Me.TxtMoneda36.TxtMonedaBase = "0"
+        Me.TxtMoneda36.TxtMonedaDecimales = Nothing
+        '
+        'Label53
+        '
+        Me.Label53.BackColor = System.Drawing.Color.Transparent
+        Me.Label53.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label53.Location = New System.Drawing.Point(8, 56)
+        Me.Label53.Name = "Label53"
+        Me.Label53.Size = New System.Drawing.Size(104, 20)
+        Me.Label53.TabIndex = 129
+        Me.Label53.Text = "Label53"
+        Me.Label53.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'cmdAceptaFormaPago
+        '
+        Me.cmdAceptaFormaPago.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdAceptaFormaPago.BackColor = System.Drawing.Color.Transparent
+        Me.cmdAceptaFormaPago.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdAceptaFormaPago.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdAceptaFormaPago.Location = New System.Drawing.Point(663, 8)
+        Me.cmdAceptaFormaPago.Name = "cmdAceptaFormaPago"
+        Me.cmdAceptaFormaPago.Size = New System.Drawing.Size(96, 23)
+        Me.cmdAceptaFormaPago.TabIndex = 10
+        Me.cmdAceptaFormaPago.Text = "&Agregar"
+        '
+        'cmdEliminaFormaPago
+        '
+        Me.cmdEliminaFormaPago.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdEliminaFormaPago.BackColor = System.Drawing.Color.Transparent
+        Me.cmdEliminaFormaPago.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdEliminaFormaPago.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdEliminaFormaPago.Location = New System.Drawing.Point(663, 32)
+        Me.cmdEliminaFormaPago.Name = "cmdEliminaFormaPago"
+        Me.cmdEliminaFormaPago.Size = New System.Drawing.Size(96, 23)
+        Me.cmdEliminaFormaPago.TabIndex = 11
+        Me.cmdEliminaFormaPago.Text = "&Eliminar"
+        '
+        'Label56
+        '
+        Me.Label56.BackColor = System.Drawing.Color.Transparent
+        Me.Label56.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label56.Location = New System.Drawing.Point(8, 32)
+        Me.Label56.Name = "Label56"
+        Me.Label56.Size = New System.Drawing.Size(104, 20)
+        Me.Label56.TabIndex = 123
+        Me.Label56.Text = "Label56"
+        Me.Label56.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox5
+        '
+        Me.TextBox5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox5.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox5.Location = New System.Drawing.Point(120, 8)
+        Me.TextBox5.MaxLength = 5
+        Me.TextBox5.Name = "TextBox5"
+        Me.TextBox5.Size = New System.Drawing.Size(112, 20)
+        Me.TextBox5.TabIndex = 5
+        Me.TextBox5.Text = "TEXTBOX5"
+        '
+        'TextBox24
+        '
+        Me.TextBox24.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox24.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox24.Location = New System.Drawing.Point(120, 32)
+        Me.TextBox24.MaxLength = 5
+        Me.TextBox24.Name = "TextBox24"
+        Me.TextBox24.Size = New System.Drawing.Size(112, 20)
+        Me.TextBox24.TabIndex = 6
+        Me.TextBox24.Text = "TEXTBOX24"
+        '
+        'Label59
+        '
+        Me.Label59.BackColor = System.Drawing.Color.Transparent
+        Me.Label59.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label59.Location = New System.Drawing.Point(8, 8)
+        Me.Label59.Name = "Label59"
+        Me.Label59.Size = New System.Drawing.Size(104, 20)
+        Me.Label59.TabIndex = 120
+        Me.Label59.Text = "Label59"
+        Me.Label59.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'tabIndex3
+        '
+        Me.tabIndex3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.tabIndex3.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.tabIndex3.Location = New System.Drawing.Point(8, 120)
+        Me.tabIndex3.MaxLength = 5
+        Me.tabIndex3.Name = "tabIndex3"
+        Me.tabIndex3.Size = New System.Drawing.Size(136, 20)
+        Me.tabIndex3.TabIndex = 12
+        Me.tabIndex3.Text = ""
+        '
+        'Label55
+        '
+        Me.Label55.BackColor = System.Drawing.Color.Transparent
+        Me.Label55.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label55.Location = New System.Drawing.Point(248, 32)
+        Me.Label55.Name = "Label55"
+        Me.Label55.Size = New System.Drawing.Size(368, 20)
+        Me.Label55.TabIndex = 128
+        Me.Label55.Text = "Label55"
+        Me.Label55.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label60
+        '
+        Me.Label60.BackColor = System.Drawing.Color.Transparent
+        Me.Label60.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label60.Location = New System.Drawing.Point(248, 8)
+        Me.Label60.Name = "Label60"
+        Me.Label60.Size = New System.Drawing.Size(368, 20)
+        Me.Label60.TabIndex = 122
+        Me.Label60.Text = "Label60"
+        Me.Label60.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TxtMoneda34
+        '
+        Me.TxtMoneda34.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda34.Location = New System.Drawing.Point(120, 56)
+        Me.TxtMoneda34.MaxLength = 9
+        Me.TxtMoneda34.Name = "TxtMoneda34"
+        Me.TxtMoneda34.ReadOnly = True
+        Me.TxtMoneda34.Size = New System.Drawing.Size(112, 20)
+        Me.TxtMoneda34.TabIndex = 134
+        Me.TxtMoneda34.Text = "TxtMoneda34"
+        Me.TxtMoneda34.TxtMonedaBase = "0"
+        Me.TxtMoneda34.TxtMonedaDecimales = Nothing
+        '
+        'TabPage3
+        '
+        Me.TabPage3.Controls.Add(Me.Label64)
+        Me.TabPage3.Controls.Add(Me.TextBox19)
+        Me.TabPage3.Controls.Add(Me.Label72)
+        Me.TabPage3.Controls.Add(Me.Label51)
+        Me.TabPage3.Controls.Add(Me.TextBox13)
+        Me.TabPage3.Controls.Add(Me.Label63)
+        Me.TabPage3.Controls.Add(Me.Label50)
+        Me.TabPage3.Controls.Add(Me.TextBox29)
+        Me.TabPage3.Controls.Add(Me.Label43)
+        Me.TabPage3.Controls.Add(Me.dgCheque)
+        Me.TabPage3.Controls.Add(Me.TextBox26)
+        Me.TabPage3.Controls.Add(Me.TextBox27)
+        Me.TabPage3.Controls.Add(Me.TextBox28)
+        Me.TabPage3.Controls.Add(Me.Label61)
+        Me.TabPage3.Controls.Add(Me.Label62)
+        Me.TabPage3.Controls.Add(Me.Label65)
+        Me.TabPage3.Controls.Add(Me.TextBox30)
+        Me.TabPage3.Controls.Add(Me.Label66)
+        Me.TabPage3.Controls.Add(Me.Label67)
+        Me.TabPage3.Controls.Add(Me.tabIndex4)
+        Me.TabPage3.Location = New System.Drawing.Point(4, 22)
+        Me.TabPage3.Name = "TabPage3"
+        Me.TabPage3.Size = New System.Drawing.Size(768, 326)
+        Me.TabPage3.TabIndex = 2
+        Me.TabPage3.Text = "Cheques"
+        Me.TabPage3.Visible = False
+        '
+        'Label64
+        '
+        Me.Label64.BackColor = System.Drawing.Color.Transparent
+        Me.Label64.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label64.Location = New System.Drawing.Point(248, 80)
+        Me.Label64.Name = "Label64"
+        Me.Label64.Size = New System.Drawing.Size(424, 20)
+        Me.Label64.TabIndex = 150
+        Me.Label64.Text = "Label64"
+        Me.Label64.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TextBox19
+        '
+        Me.TextBox19.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox19.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox19.Location = New System.Drawing.Point(120, 80)
+        Me.TextBox19.MaxLength = 5
+        Me.TextBox19.Name = "TextBox19"
+        Me.TextBox19.Size = New System.Drawing.Size(112, 20)
+        Me.TextBox19.TabIndex = 149
+        Me.TextBox19.Text = "TEXTBOX19"
+        '
+        'Label72
+        '
+        Me.Label72.BackColor = System.Drawing.Color.Transparent
+        Me.Label72.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label72.Location = New System.Drawing.Point(8, 80)
+        Me.Label72.Name = "Label72"
+        Me.Label72.Size = New System.Drawing.Size(104, 20)
+        Me.Label72.TabIndex = 148
+        Me.Label72.Text = "Label72"
+        Me.Label72.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label51
+        '
+        Me.Label51.BackColor = System.Drawing.Color.Transparent
+        Me.Label51.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label51.Location = New System.Drawing.Point(248, 56)
+        Me.Label51.Name = "Label51"
+        Me.Label51.Size = New System.Drawing.Size(424, 20)
+        Me.Label51.TabIndex = 147
+        Me.Label51.Text = "Label51"
+        Me.Label51.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TextBox13
+        '
+        Me.TextBox13.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox13.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox13.Location = New System.Drawing.Point(120, 56)
+        Me.TextBox13.MaxLength = 5
+        Me.TextBox13.Name = "TextBox13"
+        Me.TextBox13.Size = New System.Drawing.Size(112, 20)
+        Me.TextBox13.TabIndex = 146
+        Me.TextBox13.Text = "TEXTBOX13"
+        '
+        'Label63
+        '
+        Me.Label63.BackColor = System.Drawing.Color.Transparent
+        Me.Label63.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label63.Location = New System.Drawing.Point(8, 56)
+        Me.Label63.Name = "Label63"
+        Me.Label63.Size = New System.Drawing.Size(104, 20)
+        Me.Label63.TabIndex = 145
+        Me.Label63.Text = "Label63"
+        Me.Label63.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label50
+        '
+        Me.Label50.BackColor = System.Drawing.Color.Transparent
+        Me.Label50.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label50.Location = New System.Drawing.Point(296, 32)
+        Me.Label50.Name = "Label50"
+        Me.Label50.Size = New System.Drawing.Size(424, 20)
+        Me.Label50.TabIndex = 144
+        Me.Label50.Text = "Label50"
+        Me.Label50.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TextBox29
+        '
+        Me.TextBox29.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox29.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox29.Location = New System.Drawing.Point(120, 32)
+        Me.TextBox29.MaxLength = 5
+        Me.TextBox29.Name = "TextBox29"
+        Me.TextBox29.Size = New System.Drawing.Size(162, 20)
+        Me.TextBox29.TabIndex = 143
+        Me.TextBox29.Text = "TEXTBOX29"
+        '
+        'Label43
+        '
+        Me.Label43.BackColor = System.Drawing.Color.Transparent
+        Me.Label43.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label43.Location = New System.Drawing.Point(8, 32)
+        Me.Label43.Name = "Label43"
+        Me.Label43.Size = New System.Drawing.Size(104, 20)
+        Me.Label43.TabIndex = 142
+        Me.Label43.Text = "Label43"
+        Me.Label43.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'dgCheque
+        '
+        Me.dgCheque.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgCheque.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.dgCheque.CaptionText = "Cheque"
+        Me.dgCheque.DataMember = ""
+        Me.dgCheque.FlatMode = True
+        Me.dgCheque.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.dgCheque.Location = New System.Drawing.Point(8, 176)
+        Me.dgCheque.Name = "dgCheque"
+        Me.dgCheque.Size = New System.Drawing.Size(751, 136)
+        Me.dgCheque.TabIndex = 83
+        Me.dgCheque.TabStop = False
+        '
+        'TextBox26
+        '
+        Me.TextBox26.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox26.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox26.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox26.Location = New System.Drawing.Point(120, 128)
+        Me.TextBox26.MaxLength = 60
+        Me.TextBox26.Name = "TextBox26"
+        Me.TextBox26.Size = New System.Drawing.Size(639, 20)
+        Me.TextBox26.TabIndex = 16
+        Me.TextBox26.Text = "TEXTBOX26"
+        '
+        'TextBox27
+        '
+        Me.TextBox27.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox27.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox27.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox27.Location = New System.Drawing.Point(120, 104)
+        Me.TextBox27.MaxLength = 30
+        Me.TextBox27.Name = "TextBox27"
+        Me.TextBox27.Size = New System.Drawing.Size(639, 20)
+        Me.TextBox27.TabIndex = 14
+        Me.TextBox27.Text = "TEXTBOX27"
+        '
+        'TextBox28
+        '
+        Me.TextBox28.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox28.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox28.Location = New System.Drawing.Point(120, 152)
+        Me.TextBox28.MaxLength = 10
+        Me.TextBox28.Name = "TextBox28"
+        Me.TextBox28.Size = New System.Drawing.Size(112, 20)
+        Me.TextBox28.TabIndex = 17
+        Me.TextBox28.Text = "TEXTBOX28"
+        '
+        'Label61
+        '
+        Me.Label61.BackColor = System.Drawing.Color.Transparent
+        Me.Label61.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label61.Location = New System.Drawing.Point(8, 152)
+        Me.Label61.Name = "Label61"
+        Me.Label61.Size = New System.Drawing.Size(104, 20)
+        Me.Label61.TabIndex = 141
+        Me.Label61.Text = "Label61"
+        Me.Label61.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label62
+        '
+        Me.Label62.BackColor = System.Drawing.Color.Transparent
+        Me.Label62.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label62.Location = New System.Drawing.Point(8, 128)
+        Me.Label62.Name = "Label62"
+        Me.Label62.Size = New System.Drawing.Size(104, 20)
+        Me.Label62.TabIndex = 140
+        Me.Label62.Text = "Label62"
+        Me.Label62.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label65
+        '
+        Me.Label65.BackColor = System.Drawing.Color.Transparent
+        Me.Label65.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label65.Location = New System.Drawing.Point(8, 104)
+        Me.Label65.Name = "Label65"
+        Me.Label65.Size = New System.Drawing.Size(104, 20)
+        Me.Label65.TabIndex = 133
+        Me.Label65.Text = "Label65"
+        Me.Label65.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox30
+        '
+        Me.TextBox30.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox30.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox30.Location = New System.Drawing.Point(120, 8)
+        Me.TextBox30.MaxLength = 5
+        Me.TextBox30.Name = "TextBox30"
+        Me.TextBox30.Size = New System.Drawing.Size(112, 20)
+        Me.TextBox30.TabIndex = 13
+        Me.TextBox30.Text = "TEXTBOX30"
+        '
+        'Label66
+        '
+        Me.Label66.BackColor = System.Drawing.Color.Transparent
+        Me.Label66.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label66.Location = New System.Drawing.Point(8, 8)
+        Me.Label66.Name = "Label66"
+        Me.Label66.Size = New System.Drawing.Size(104, 20)
+        Me.Label66.TabIndex = 130
+        Me.Label66.Text = "Label66"
+        Me.Label66.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label67
+        '
+        Me.Label67.BackColor = System.Drawing.Color.Transparent
+        Me.Label67.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label67.Location = New System.Drawing.Point(248, 8)
+        Me.Label67.Name = "Label67"
+        Me.Label67.Size = New System.Drawing.Size(512, 20)
+        Me.Label67.TabIndex = 132
+        Me.Label67.Text = "Label67"
+        Me.Label67.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'tabIndex4
+        '
+        Me.tabIndex4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.tabIndex4.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.tabIndex4.Location = New System.Drawing.Point(8, 176)
+        Me.tabIndex4.MaxLength = 5
+        Me.tabIndex4.Name = "tabIndex4"
+        Me.tabIndex4.Size = New System.Drawing.Size(112, 20)
+        Me.tabIndex4.TabIndex = 18
+        Me.tabIndex4.Text = ""
+        '
+        'TabPage4
+        '
+        Me.TabPage4.Controls.Add(Me.dgTarjeta)
+        Me.TabPage4.Controls.Add(Me.Label68)
+        Me.TabPage4.Controls.Add(Me.TextBox31)
+        Me.TabPage4.Controls.Add(Me.Label69)
+        Me.TabPage4.Controls.Add(Me.TextBox32)
+        Me.TabPage4.Controls.Add(Me.Label70)
+        Me.TabPage4.Controls.Add(Me.tabIndex5)
+        Me.TabPage4.Location = New System.Drawing.Point(4, 22)
+        Me.TabPage4.Name = "TabPage4"
+        Me.TabPage4.Size = New System.Drawing.Size(768, 326)
+        Me.TabPage4.TabIndex = 3
+        Me.TabPage4.Text = "Tarjetas"
+        Me.TabPage4.Visible = False
+        '
+        'dgTarjeta
+        '
+        Me.dgTarjeta.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgTarjeta.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.dgTarjeta.CaptionText = "Tarjeta"
+        Me.dgTarjeta.DataMember = ""
+        Me.dgTarjeta.FlatMode = True
+        Me.dgTarjeta.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.dgTarjeta.Location = New System.Drawing.Point(8, 64)
+        Me.dgTarjeta.Name = "dgTarjeta"
+        Me.dgTarjeta.Size = New System.Drawing.Size(751, 248)
+        Me.dgTarjeta.TabIndex = 84
+        Me.dgTarjeta.TabStop = False
+        '
+        'Label68
+        '
+        Me.Label68.BackColor = System.Drawing.Color.Transparent
+        Me.Label68.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label68.Location = New System.Drawing.Point(240, 8)
+        Me.Label68.Name = "Label68"
+        Me.Label68.Size = New System.Drawing.Size(520, 20)
+        Me.Label68.TabIndex = 138
+        Me.Label68.Text = "Label68"
+        Me.Label68.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TextBox31
+        '
+        Me.TextBox31.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox31.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox31.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox31.Location = New System.Drawing.Point(120, 32)
+        Me.TextBox31.MaxLength = 30
+        Me.TextBox31.Name = "TextBox31"
+        Me.TextBox31.Size = New System.Drawing.Size(639, 20)
+        Me.TextBox31.TabIndex = 20
+        Me.TextBox31.Text = "TEXTBOX31"
+        '
+        'Label69
+        '
+        Me.Label69.BackColor = System.Drawing.Color.Transparent
+        Me.Label69.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label69.Location = New System.Drawing.Point(8, 32)
+        Me.Label69.Name = "Label69"
+        Me.Label69.Size = New System.Drawing.Size(104, 20)
+        Me.Label69.TabIndex = 137
+        Me.Label69.Text = "Label69"
+        Me.Label69.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox32
+        '
+        Me.TextBox32.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox32.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox32.Location = New System.Drawing.Point(120, 8)
+        Me.TextBox32.MaxLength = 5
+        Me.TextBox32.Name = "TextBox32"
+        Me.TextBox32.Size = New System.Drawing.Size(112, 20)
+        Me.TextBox32.TabIndex = 19
+        Me.TextBox32.Text = "TEXTBOX32"
+        '
+        'Label70
+        '
+        Me.Label70.BackColor = System.Drawing.Color.Transparent
+        Me.Label70.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label70.Location = New System.Drawing.Point(8, 8)
+        Me.Label70.Name = "Label70"
+        Me.Label70.Size = New System.Drawing.Size(104, 20)
+        Me.Label70.TabIndex = 133
+        Me.Label70.Text = "Label70"
+        Me.Label70.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'tabIndex5
+        '
+        Me.tabIndex5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.tabIndex5.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.tabIndex5.Location = New System.Drawing.Point(8, 136)
+        Me.tabIndex5.MaxLength = 5
+        Me.tabIndex5.Name = "tabIndex5"
+        Me.tabIndex5.Size = New System.Drawing.Size(94, 20)
+        Me.tabIndex5.TabIndex = 21
+        Me.tabIndex5.Text = ""
+        '
+        'TabPage5
+        '
+        Me.TabPage5.Controls.Add(Me.dgNotaCredito)
+        Me.TabPage5.Controls.Add(Me.tabIndex6)
+        Me.TabPage5.Controls.Add(Me.TextBox33)
+        Me.TabPage5.Controls.Add(Me.Label71)
+        Me.TabPage5.Location = New System.Drawing.Point(4, 22)
+        Me.TabPage5.Name = "TabPage5"
+        Me.TabPage5.Size = New System.Drawing.Size(768, 326)
+        Me.TabPage5.TabIndex = 4
+        Me.TabPage5.Text = "Notas de Credito"
+        Me.TabPage5.Visible = False
+        '
+        'dgNotaCredito
+        '
+        Me.dgNotaCredito.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgNotaCredito.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.dgNotaCredito.CaptionText = "Nota de Crédito"
+        Me.dgNotaCredito.DataMember = ""
+        Me.dgNotaCredito.FlatMode = True
+        Me.dgNotaCredito.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.dgNotaCredito.Location = New System.Drawing.Point(8, 40)
+        Me.dgNotaCredito.Name = "dgNotaCredito"
+        Me.dgNotaCredito.Size = New System.Drawing.Size(751, 272)
+        Me.dgNotaCredito.TabIndex = 83
+        Me.dgNotaCredito.TabStop = False
+        '
+        'tabIndex6
+        '
+        Me.tabIndex6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.tabIndex6.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.tabIndex6.Location = New System.Drawing.Point(8, 40)
+        Me.tabIndex6.MaxLength = 5
+        Me.tabIndex6.Name = "tabIndex6"
+        Me.tabIndex6.Size = New System.Drawing.Size(94, 20)
+        Me.tabIndex6.TabIndex = 21
+        Me.tabIndex6.Text = ""
+        '
+        'TextBox33
+        '
+        Me.TextBox33.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox33.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox33.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox33.Location = New System.Drawing.Point(120, 8)
+        Me.TextBox33.MaxLength = 9
+        Me.TextBox33.Name = "TextBox33"
+        Me.TextBox33.Size = New System.Drawing.Size(639, 20)
+        Me.TextBox33.TabIndex = 19
+        Me.TextBox33.Text = "TEXTBOX33"
+        '
+        'Label71
+        '
+        Me.Label71.BackColor = System.Drawing.Color.Transparent
+        Me.Label71.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label71.Location = New System.Drawing.Point(8, 8)
+        Me.Label71.Name = "Label71"
+        Me.Label71.Size = New System.Drawing.Size(104, 20)
+        Me.Label71.TabIndex = 141
+        Me.Label71.Text = "Label71"
+        Me.Label71.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtMoneda37
+        '
+        Me.TxtMoneda37.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda37.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda37.Location = New System.Drawing.Point(466, 512)
+        Me.TxtMoneda37.Name = "TxtMoneda37"
+        Me.TxtMoneda37.ReadOnly = True
+        Me.TxtMoneda37.Size = New System.Drawing.Size(152, 20)
+        Me.TxtMoneda37.TabIndex = 480
+        Me.TxtMoneda37.Text = "TxtMoneda37"
+        Me.TxtMoneda37.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda37.TxtMonedaBase = "0"
+        Me.TxtMoneda37.TxtMonedaDecimales = Nothing
+        '
+        'Label54
+        '
+        Me.Label54.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label54.BackColor = System.Drawing.Color.Transparent
+        Me.Label54.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label54.Location = New System.Drawing.Point(16, 472)
+        Me.Label54.Name = "Label54"
+        Me.Label54.Size = New System.Drawing.Size(120, 23)
+        Me.Label54.TabIndex = 590
+        Me.Label54.Text = "Total Gasto"
+        Me.Label54.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TxtMoneda38
+        '
+        Me.TxtMoneda38.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda38.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda38.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtMoneda38.Location = New System.Drawing.Point(144, 472)
+        Me.TxtMoneda38.Name = "TxtMoneda38"
+        Me.TxtMoneda38.ReadOnly = True
+        Me.TxtMoneda38.Size = New System.Drawing.Size(136, 20)
+        Me.TxtMoneda38.TabIndex = 591
+        Me.TxtMoneda38.Text = "TxtMoneda38"
+        Me.TxtMoneda38.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda38.TxtMonedaBase = "0"
+        Me.TxtMoneda38.TxtMonedaDecimales = Nothing
+        '
+        'CompraImportacion
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(794, 576)
+        Me.Controls.Add(Me.WinPopup1)
+        Me.Controls.Add(Me.Panel4)
+        Me.Controls.Add(Me.Panel6)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.Panel5)
+        Me.Controls.Add(Me.Panel3)
+        Me.Controls.Add(Me.TxtMoneda38)
+        Me.Controls.Add(Me.TxtMoneda31)
+        Me.Controls.Add(Me.TxtMoneda30)
+        Me.Controls.Add(Me.TxtMoneda26)
+        Me.Controls.Add(Me.TxtMoneda8)
+        Me.Controls.Add(Me.TxtMoneda29)
+        Me.Controls.Add(Me.TextBox23)
+        Me.Controls.Add(Me.TextBox12)
+        Me.Controls.Add(Me.TextBox11)
+        Me.Controls.Add(Me.Fecha1)
+        Me.Controls.Add(Me.TxtMoneda23)
+        Me.Controls.Add(Me.TxtMoneda1)
+        Me.Controls.Add(Me.TextBox8)
+        Me.Controls.Add(Me.TextBox7)
+        Me.Controls.Add(Me.TxtMoneda7)
+        Me.Controls.Add(Me.TxtMoneda6)
+        Me.Controls.Add(Me.TxtMoneda5)
+        Me.Controls.Add(Me.TxtMoneda4)
+        Me.Controls.Add(Me.TxtMoneda3)
+        Me.Controls.Add(Me.TextBox10)
+        Me.Controls.Add(Me.TextBox3)
+        Me.Controls.Add(Me.TextBox9)
+        Me.Controls.Add(Me.TextBox2)
+        Me.Controls.Add(Me.TextBox6)
+        Me.Controls.Add(Me.TextBox4)
+        Me.Controls.Add(Me.TxtMoneda12)
+        Me.Controls.Add(Me.TxtMoneda11)
+        Me.Controls.Add(Me.TxtMoneda10)
+        Me.Controls.Add(Me.TxtMoneda9)
+        Me.Controls.Add(Me.TextBox1)
+        Me.Controls.Add(Me.TxtMoneda27)
+        Me.Controls.Add(Me.TxtMoneda25)
+        Me.Controls.Add(Me.TxtMoneda28)
+        Me.Controls.Add(Me.TxtMoneda24)
+        Me.Controls.Add(Me.TxtMoneda20)
+        Me.Controls.Add(Me.TxtMoneda17)
+        Me.Controls.Add(Me.TxtMoneda15)
+        Me.Controls.Add(Me.txtFocus)
+        Me.Controls.Add(Me.TxtMoneda2)
+        Me.Controls.Add(Me.Label54)
+        Me.Controls.Add(Me.dgDetalle)
+        Me.Controls.Add(Me.Label58)
+        Me.Controls.Add(Me.LinkLabel4)
+        Me.Controls.Add(Me.LinkLabel3)
+        Me.Controls.Add(Me.LinkLabel2)
+        Me.Controls.Add(Me.LinkLabel1)
+        Me.Controls.Add(Me.Label14)
+        Me.Controls.Add(Me.Label9)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.Label18)
+        Me.Controls.Add(Me.Label16)
+        Me.Controls.Add(Me.Label57)
+        Me.Controls.Add(Me.Panel2)
+        Me.Controls.Add(Me.TopLeftColor)
+        Me.Controls.Add(Me.BottomRightColor)
+        Me.Controls.Add(Me.Label34)
+        Me.Controls.Add(Me.Label36)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label49)
+        Me.Controls.Add(Me.Label33)
+        Me.Controls.Add(Me.Label30)
+        Me.Controls.Add(Me.Label31)
+        Me.Controls.Add(Me.Label28)
+        Me.Controls.Add(Me.Label29)
+        Me.Controls.Add(Me.Label13)
+        Me.Controls.Add(Me.Label12)
+        Me.Controls.Add(Me.Label11)
+        Me.Controls.Add(Me.Label10)
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.Volcar1)
+        Me.Controls.Add(Me.Label19)
+        Me.Controls.Add(Me.Borrar1)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.Label20)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Label17)
+        Me.Controls.Add(Me.Label15)
+        Me.Controls.Add(Me.Volcar2)
+        Me.Controls.Add(Me.Borrar2)
+        Me.Controls.Add(Me.Label21)
+        Me.Controls.Add(Me.Label35)
+        Me.Controls.Add(Me.GroupBox4)
+        Me.Controls.Add(Me.cmdConsulta)
+        Me.Controls.Add(Me.Label32)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
+        Me.Name = "CompraImportacion"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Compra de Importación"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        CType(Me.dgDetalle, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Panel1.ResumeLayout(False)
+        CType(Me.NumericUpDown1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.DgCuotas, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupBox4.ResumeLayout(False)
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel3.ResumeLayout(False)
+        CType(Me.dgOrdenCompra, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Panel4.ResumeLayout(False)
+        CType(Me.dgProductos, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.dgGastoCompra, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Panel5.ResumeLayout(False)
+        CType(Me.dgPorcentajePrecio, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Panel6.ResumeLayout(False)
+        Me.TabControl1.ResumeLayout(False)
+        Me.TabPage2.ResumeLayout(False)
+        CType(Me.dgFormaPago, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TabPage3.ResumeLayout(False)
+        CType(Me.dgCheque, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TabPage4.ResumeLayout(False)
+        CType(Me.dgTarjeta, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TabPage5.ResumeLayout(False)
+        CType(Me.dgNotaCredito, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+#End Region
+
+End Class
+End Namespace

@@ -1,0 +1,449 @@
+Namespace stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class ControlIngProdTerOF
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents cmdMostrar As System.Windows.Forms.Button
+    Friend WithEvents cmdLimpiar As System.Windows.Forms.Button
+    Friend WithEvents TopLeftColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents BottomRightColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents WinPopup1 As WinPopup.WinPopup
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Fecha1 As Fecha.Fecha
+    Friend WithEvents Fecha2 As Fecha.Fecha
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Tool As System.Windows.Forms.ToolTip
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Me.cmdMostrar = New System.Windows.Forms.Button
+        Me.cmdLimpiar = New System.Windows.Forms.Button
+        Me.TopLeftColor = New LaMarvin.Windows.Forms.ColorPicker
+        Me.BottomRightColor = New LaMarvin.Windows.Forms.ColorPicker
+        Me.WinPopup1 = New WinPopup.WinPopup
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.TextBox2 = New System.Windows.Forms.TextBox
+        Me.TextBox1 = New System.Windows.Forms.TextBox
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.TextBox6 = New System.Windows.Forms.TextBox
+        Me.TextBox5 = New System.Windows.Forms.TextBox
+        Me.Label32 = New System.Windows.Forms.Label
+        Me.Label20 = New System.Windows.Forms.Label
+        Me.Fecha1 = New Fecha.Fecha
+        Me.Fecha2 = New Fecha.Fecha
+        Me.Label30 = New System.Windows.Forms.Label
+        Me.Label18 = New System.Windows.Forms.Label
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.Tool = New System.Windows.Forms.ToolTip(Me.components)
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.RadioButton2 = New System.Windows.Forms.RadioButton
+        Me.RadioButton1 = New System.Windows.Forms.RadioButton
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.Label8 = New System.Windows.Forms.Label
+        Me.TextBox3 = New System.Windows.Forms.TextBox
+        Me.TextBox4 = New System.Windows.Forms.TextBox
+        Me.GroupBox1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'cmdMostrar
+        '
+        Me.cmdMostrar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdMostrar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdMostrar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdMostrar.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdMostrar.Location = New System.Drawing.Point(608, 16)
+        Me.cmdMostrar.Name = "cmdMostrar"
+        Me.cmdMostrar.Size = New System.Drawing.Size(96, 23)
+        Me.cmdMostrar.TabIndex = 0
+        Me.cmdMostrar.Text = "&Mostrar"
+        '
+        'cmdLimpiar
+        '
+        Me.cmdLimpiar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdLimpiar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdLimpiar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdLimpiar.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdLimpiar.Location = New System.Drawing.Point(608, 40)
+        Me.cmdLimpiar.Name = "cmdLimpiar"
+        Me.cmdLimpiar.Size = New System.Drawing.Size(96, 23)
+        Me.cmdLimpiar.TabIndex = 1
+        Me.cmdLimpiar.Text = "&Limpiar"
+        '
+        'TopLeftColor
+        '
+        Me.TopLeftColor.Color = System.Drawing.SystemColors.Control
+        Me.TopLeftColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
+        Me.TopLeftColor.ForeColor = System.Drawing.Color.Cyan
+        Me.TopLeftColor.Location = New System.Drawing.Point(0, 0)
+        Me.TopLeftColor.Name = "TopLeftColor"
+        Me.TopLeftColor.Size = New System.Drawing.Size(12, 13)
+        Me.TopLeftColor.TabIndex = 3
+        Me.TopLeftColor.Text = "ColorPicker1"
+        Me.TopLeftColor.TextDisplayed = False
+        '
+        'BottomRightColor
+        '
+        Me.BottomRightColor.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.BottomRightColor.Color = System.Drawing.SystemColors.Control
+        Me.BottomRightColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
+        Me.BottomRightColor.Location = New System.Drawing.Point(709, 147)
+        Me.BottomRightColor.Name = "BottomRightColor"
+        Me.BottomRightColor.Size = New System.Drawing.Size(12, 12)
+        Me.BottomRightColor.TabIndex = 2
+        Me.BottomRightColor.Text = "ColorPicker1"
+        Me.BottomRightColor.TextDisplayed = False
+        '
+        'WinPopup1
+        '
+        Me.WinPopup1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.WinPopup1.BackColor = System.Drawing.SystemColors.ActiveCaption
+        Me.WinPopup1.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.WinPopup1.Location = New System.Drawing.Point(477, 45)
+        Me.WinPopup1.Name = "WinPopup1"
+        Me.WinPopup1.Size = New System.Drawing.Size(230, 100)
+        Me.WinPopup1.TabIndex = 29
+        Me.WinPopup1.Visible = False
+        Me.WinPopup1.WinPopupAutoHide = False
+        Me.WinPopup1.WinPopupAutoShow = False
+        Me.WinPopup1.WinPopupGosth = False
+        Me.WinPopup1.WinPopupGosthSpeed = 25
+        '
+        'Label1
+        '
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label1.Location = New System.Drawing.Point(-32, 16)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(200, 20)
+        Me.Label1.TabIndex = 48
+        Me.Label1.Text = "Desde Sucursal"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox2
+        '
+        Me.TextBox2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox2.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox2.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox2.Location = New System.Drawing.Point(176, 40)
+        Me.TextBox2.MaxLength = 5
+        Me.TextBox2.Name = "TextBox2"
+        Me.TextBox2.TabIndex = 5
+        Me.TextBox2.Text = "TEXTBOX2"
+        '
+        'TextBox1
+        '
+        Me.TextBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox1.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox1.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox1.Location = New System.Drawing.Point(176, 16)
+        Me.TextBox1.MaxLength = 5
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.TabIndex = 4
+        Me.TextBox1.Text = "TEXTBOX1"
+        '
+        'Label3
+        '
+        Me.Label3.BackColor = System.Drawing.Color.Transparent
+        Me.Label3.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label3.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label3.Location = New System.Drawing.Point(-32, 64)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(200, 20)
+        Me.Label3.TabIndex = 54
+        Me.Label3.Text = "Desde Fecha"
+        Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox6
+        '
+        Me.TextBox6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox6.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox6.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox6.Location = New System.Drawing.Point(176, 208)
+        Me.TextBox6.MaxLength = 5
+        Me.TextBox6.Name = "TextBox6"
+        Me.TextBox6.TabIndex = 9
+        Me.TextBox6.Text = "TEXTBOX6"
+        Me.TextBox6.Visible = False
+        '
+        'TextBox5
+        '
+        Me.TextBox5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox5.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox5.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox5.Location = New System.Drawing.Point(176, 184)
+        Me.TextBox5.MaxLength = 5
+        Me.TextBox5.Name = "TextBox5"
+        Me.TextBox5.TabIndex = 8
+        Me.TextBox5.Text = "TEXTBOX5"
+        Me.TextBox5.Visible = False
+        '
+        'Label32
+        '
+        Me.Label32.BackColor = System.Drawing.Color.Transparent
+        Me.Label32.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label32.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label32.Location = New System.Drawing.Point(288, 208)
+        Me.Label32.Name = "Label32"
+        Me.Label32.Size = New System.Drawing.Size(424, 20)
+        Me.Label32.TabIndex = 57
+        Me.Label32.Text = "Label32"
+        Me.Label32.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Label32.Visible = False
+        '
+        'Label20
+        '
+        Me.Label20.BackColor = System.Drawing.Color.Transparent
+        Me.Label20.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label20.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label20.Location = New System.Drawing.Point(288, 184)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(424, 20)
+        Me.Label20.TabIndex = 56
+        Me.Label20.Text = "Label20"
+        Me.Label20.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Label20.Visible = False
+        '
+        'Fecha1
+        '
+        Me.Fecha1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Fecha1.FechaDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.Fecha1.Location = New System.Drawing.Point(176, 64)
+        Me.Fecha1.MaxLength = 10
+        Me.Fecha1.Name = "Fecha1"
+        Me.Fecha1.TabIndex = 6
+        Me.Fecha1.Text = "Fecha1"
+        '
+        'Fecha2
+        '
+        Me.Fecha2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Fecha2.FechaDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.Fecha2.Location = New System.Drawing.Point(176, 88)
+        Me.Fecha2.MaxLength = 10
+        Me.Fecha2.Name = "Fecha2"
+        Me.Fecha2.TabIndex = 7
+        Me.Fecha2.Text = "Fecha2"
+        '
+        'Label30
+        '
+        Me.Label30.BackColor = System.Drawing.Color.Transparent
+        Me.Label30.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label30.Location = New System.Drawing.Point(288, 40)
+        Me.Label30.Name = "Label30"
+        Me.Label30.Size = New System.Drawing.Size(424, 20)
+        Me.Label30.TabIndex = 51
+        Me.Label30.Text = "Label30"
+        Me.Label30.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label18
+        '
+        Me.Label18.BackColor = System.Drawing.Color.Transparent
+        Me.Label18.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label18.Location = New System.Drawing.Point(288, 16)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(424, 20)
+        Me.Label18.TabIndex = 50
+        Me.Label18.Text = "Label18"
+        Me.Label18.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label2
+        '
+        Me.Label2.BackColor = System.Drawing.Color.Transparent
+        Me.Label2.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label2.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label2.Location = New System.Drawing.Point(-32, 40)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(200, 20)
+        Me.Label2.TabIndex = 60
+        Me.Label2.Text = "Hasta Sucursal"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label4
+        '
+        Me.Label4.BackColor = System.Drawing.Color.Transparent
+        Me.Label4.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label4.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label4.Location = New System.Drawing.Point(-32, 88)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(200, 20)
+        Me.Label4.TabIndex = 61
+        Me.Label4.Text = "Hasta Fecha"
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label5
+        '
+        Me.Label5.BackColor = System.Drawing.Color.Transparent
+        Me.Label5.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label5.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label5.Location = New System.Drawing.Point(-24, 184)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(200, 20)
+        Me.Label5.TabIndex = 62
+        Me.Label5.Text = "Desde Tarjeta"
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label5.Visible = False
+        '
+        'Label6
+        '
+        Me.Label6.BackColor = System.Drawing.Color.Transparent
+        Me.Label6.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label6.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label6.Location = New System.Drawing.Point(-24, 208)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(200, 20)
+        Me.Label6.TabIndex = 63
+        Me.Label6.Text = "Desde Tarjeta"
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label6.Visible = False
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.RadioButton2)
+        Me.GroupBox1.Controls.Add(Me.RadioButton1)
+        Me.GroupBox1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.GroupBox1.ForeColor = System.Drawing.Color.Transparent
+        Me.GroupBox1.Location = New System.Drawing.Point(512, 72)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(184, 64)
+        Me.GroupBox1.TabIndex = 66
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "Tipo de Informe"
+        Me.GroupBox1.Visible = False
+        '
+        'RadioButton2
+        '
+        Me.RadioButton2.Location = New System.Drawing.Point(16, 40)
+        Me.RadioButton2.Name = "RadioButton2"
+        Me.RadioButton2.Size = New System.Drawing.Size(104, 16)
+        Me.RadioButton2.TabIndex = 1
+        Me.RadioButton2.Text = "Resumen"
+        '
+        'RadioButton1
+        '
+        Me.RadioButton1.Location = New System.Drawing.Point(16, 16)
+        Me.RadioButton1.Name = "RadioButton1"
+        Me.RadioButton1.Size = New System.Drawing.Size(104, 16)
+        Me.RadioButton1.TabIndex = 0
+        Me.RadioButton1.Text = "Detalle"
+        '
+        'Label7
+        '
+        Me.Label7.BackColor = System.Drawing.Color.Transparent
+        Me.Label7.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label7.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label7.Location = New System.Drawing.Point(-32, 112)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(200, 20)
+        Me.Label7.TabIndex = 67
+        Me.Label7.Text = "Desde "
+        Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label8
+        '
+        Me.Label8.BackColor = System.Drawing.Color.Transparent
+        Me.Label8.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label8.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label8.Location = New System.Drawing.Point(-32, 136)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(200, 20)
+        Me.Label8.TabIndex = 68
+        Me.Label8.Text = "Hasta"
+        Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox3
+        '
+        Me.TextBox3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox3.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox3.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox3.Location = New System.Drawing.Point(176, 112)
+        Me.TextBox3.MaxLength = 5
+        Me.TextBox3.Name = "TextBox3"
+        Me.TextBox3.TabIndex = 69
+        Me.TextBox3.Text = "TEXTBOX3"
+        '
+        'TextBox4
+        '
+        Me.TextBox4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox4.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox4.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox4.Location = New System.Drawing.Point(176, 136)
+        Me.TextBox4.MaxLength = 5
+        Me.TextBox4.Name = "TextBox4"
+        Me.TextBox4.TabIndex = 70
+        Me.TextBox4.Text = "TEXTBOX4"
+        '
+        'ControlIngProdTerOF
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(720, 158)
+        Me.Controls.Add(Me.TextBox4)
+        Me.Controls.Add(Me.TextBox3)
+        Me.Controls.Add(Me.Fecha2)
+        Me.Controls.Add(Me.Fecha1)
+        Me.Controls.Add(Me.TextBox6)
+        Me.Controls.Add(Me.TextBox5)
+        Me.Controls.Add(Me.TextBox2)
+        Me.Controls.Add(Me.TextBox1)
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.WinPopup1)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Label32)
+        Me.Controls.Add(Me.Label20)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.cmdMostrar)
+        Me.Controls.Add(Me.cmdLimpiar)
+        Me.Controls.Add(Me.TopLeftColor)
+        Me.Controls.Add(Me.BottomRightColor)
+        Me.Controls.Add(Me.Label30)
+        Me.Controls.Add(Me.Label18)
+        Me.KeyPreview = True
+        Me.Name = "ControlIngProdTerOF"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Control Ingreso Productos Terminados"
+        Me.GroupBox1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+End Class
+End Namespace

@@ -1,0 +1,69 @@
+Namespace Stock
+Partial Class Debitos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents TextBox23 As System.Windows.Forms.TextBox
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents TextBox24 As System.Windows.Forms.TextBox
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda35 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda31 As TxtMoneda.TxtMoneda
+    Friend WithEvents TextBox26 As System.Windows.Forms.TextBox
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents lblPedido As System.Windows.Forms.Label
+    Friend WithEvents lblDescripSuc As System.Windows.Forms.Label
+    Friend WithEvents txtNumSucursal As System.Windows.Forms.TextBox
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents cmdImprimir As System.Windows.Forms.Button
+    Friend WithEvents ConsultaCli As System.Windows.Forms.Button
+    Friend WithEvents ConsultaPro As System.Windows.Forms.Button
+    Friend WithEvents cmdPedido As System.Windows.Forms.Button
+    Friend WithEvents cmdImpBorrador As System.Windows.Forms.Button
+    Friend WithEvents Nuevo2 As System.Windows.Forms.PictureBox
+    Friend WithEvents Nuevo1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Volcar2 As System.Windows.Forms.PictureBox
+    Friend WithEvents Volcar1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Zoom2 As System.Windows.Forms.PictureBox
+    Friend WithEvents Zoom1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Copiar2 As System.Windows.Forms.PictureBox
+    Friend WithEvents Copiar1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Borrar2 As PictureBox
+    Friend WithEvents Borrar1 As PictureBox
+    Friend WithEvents Panel4 As Panel
+    Friend WithEvents TextBox1 As TextBox
+    Friend WithEvents Label31 As Label
+    Friend WithEvents Label53 As Label
+    Friend WithEvents TextBox17 As TextBox
+    Friend WithEvents TextBox27 As TextBox
+    Friend WithEvents Label54 As Label
+    Friend WithEvents Label55 As Label
+    Friend WithEvents Label56 As Label
+    Friend WithEvents Label57 As Label
+    Friend WithEvents GroupBox10 As GroupBox
+    Friend WithEvents RadioButton5 As RadioButton
+    Friend WithEvents RadioButton6 As RadioButton
+    Friend WithEvents CheckBox2 As CheckBox
+    Friend WithEvents Label58 As Label
+    Friend WithEvents GroupBox11 As GroupBox
+    Friend WithEvents GroupBox12 As GroupBox
+    Friend WithEvents Label59 As Label
+    Friend WithEvents Label61 As Label
+    Friend WithEvents Label62 As Label
+    Friend WithEvents Label63 As Label
+    Friend WithEvents Label64 As Label
+    Friend WithEvents Label65 As Label
+    Friend WithEvents Label66 As Label
+    Friend WithEvents Label67 As Label
+    Friend WithEvents Label68 As Label
+    Friend WithEvents Label69 As Label
+End Class
+End Namespace

@@ -1,0 +1,73 @@
+Namespace Stock
+    Partial Class Debitos
+        Inherits System.Windows.Forms.Form
+
+        Friend WithEvents TxtMoneda65 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda78 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda79 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda80 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda81 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda82 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda83 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda84 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda85 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda86 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda87 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda88 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda89 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda90 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda91 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda92 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda93 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda94 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda95 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda96 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda97 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda98 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda99 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda100 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda101 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda102 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda103 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda104 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda105 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda106 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda107 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda108 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda109 As TxtMoneda.TxtMoneda
+        Friend WithEvents Label93 As System.Windows.Forms.Label
+        Friend WithEvents TxtMoneda110 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda111 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda112 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda113 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda114 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda115 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda116 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda117 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda118 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda119 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda120 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda121 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda122 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda123 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda124 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda125 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda126 As TxtMoneda.TxtMoneda
+        Friend WithEvents TxtMoneda127 As TxtMoneda.TxtMoneda
+        Friend WithEvents Label94 As System.Windows.Forms.Label
+        Friend WithEvents TxtMoneda128 As TxtMoneda.TxtMoneda
+        Friend WithEvents Label95 As System.Windows.Forms.Label
+        Friend WithEvents Label96 As System.Windows.Forms.Label
+        Friend WithEvents Label97 As System.Windows.Forms.Label
+        Friend WithEvents dgMaquinas As System.Windows.Forms.DataGrid
+        Friend WithEvents Label98 As System.Windows.Forms.Label
+        Friend WithEvents Label99 As System.Windows.Forms.Label
+        Friend WithEvents Label100 As System.Windows.Forms.Label
+        Friend WithEvents Label101 As System.Windows.Forms.Label
+        Friend WithEvents Label102 As System.Windows.Forms.Label
+        Friend WithEvents Label103 As System.Windows.Forms.Label
+        Friend WithEvents Label104 As System.Windows.Forms.Label
+        Friend WithEvents Label105 As System.Windows.Forms.Label
+        Friend WithEvents Label106 As System.Windows.Forms.Label
+    End Class
+End Namespace

@@ -1,0 +1,72 @@
+Namespace Stock
+Partial Class DebitosMod
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TxtMoneda100 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda101 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda102 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda103 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda104 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda105 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda106 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda107 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda108 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda109 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label93 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda110 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda111 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda112 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda113 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda114 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda115 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda116 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda117 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda118 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda119 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda120 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda121 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda122 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda123 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda124 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda125 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda126 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda127 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label94 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda128 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label95 As System.Windows.Forms.Label
+    Friend WithEvents Label96 As System.Windows.Forms.Label
+    Friend WithEvents Label97 As System.Windows.Forms.Label
+    Friend WithEvents dgMaquinas As System.Windows.Forms.DataGrid
+    Friend WithEvents Label98 As System.Windows.Forms.Label
+    Friend WithEvents Label99 As System.Windows.Forms.Label
+    Friend WithEvents Label100 As System.Windows.Forms.Label
+    Friend WithEvents Label101 As System.Windows.Forms.Label
+    Friend WithEvents Label102 As System.Windows.Forms.Label
+    Friend WithEvents Label103 As System.Windows.Forms.Label
+    Friend WithEvents Label104 As System.Windows.Forms.Label
+    Friend WithEvents Label105 As System.Windows.Forms.Label
+    Friend WithEvents Label106 As System.Windows.Forms.Label
+    Friend WithEvents dgMaquina As System.Windows.Forms.DataGridView
+    Friend WithEvents DsBalance As Stock.DsBalance
+    Friend WithEvents CabeceraBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents Label107 As System.Windows.Forms.Label
+    Friend WithEvents Label110 As System.Windows.Forms.Label
+    Friend WithEvents Label109 As System.Windows.Forms.Label
+    Friend WithEvents Label108 As System.Windows.Forms.Label
+    Friend WithEvents Label111 As System.Windows.Forms.Label
+    Friend WithEvents Label112 As System.Windows.Forms.Label
+    Friend WithEvents Label113 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox13 As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButton8 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton7 As System.Windows.Forms.RadioButton
+    Friend WithEvents TextBox39 As System.Windows.Forms.TextBox
+    Friend WithEvents Label119 As System.Windows.Forms.Label
+    Friend WithEvents TextBox38 As System.Windows.Forms.TextBox
+    Friend WithEvents Label118 As System.Windows.Forms.Label
+    Friend WithEvents TextBox37 As System.Windows.Forms.TextBox
+    Friend WithEvents Label117 As System.Windows.Forms.Label
+    Friend WithEvents TextBox36 As System.Windows.Forms.TextBox
+    Friend WithEvents Label116 As System.Windows.Forms.Label
+    Friend WithEvents TextBox35 As System.Windows.Forms.TextBox
+End Class
+End Namespace

@@ -1,0 +1,52 @@
+Namespace Stock
+Partial Class DebitosMod
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents textfocus2 As System.Windows.Forms.TextBox
+    Friend WithEvents DgCuotas As System.Windows.Forms.DataGrid
+    Friend WithEvents Linea2 As System.Windows.Forms.Label
+    Friend WithEvents btCancelar As System.Windows.Forms.Button
+    Friend WithEvents btAceptar As System.Windows.Forms.Button
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents TxtMoneda1 As TxtMoneda.TxtMoneda
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents rbCotizacion1Venta As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents rbCotizacion2Venta As System.Windows.Forms.RadioButton
+    Friend WithEvents TxtMoneda2 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda3 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda4 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda5 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda6 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda7 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda8 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda9 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda10 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda11 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda12 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda13 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda14 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda15 As TxtMoneda.TxtMoneda
+    Friend WithEvents NumericUpDown1 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TxtMoneda16 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents TextBox8 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtMoneda18 As TxtMoneda.TxtMoneda
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents TextBox11 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtMoneda19 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda20 As TxtMoneda.TxtMoneda
+    Friend WithEvents rbCotizacion1Compra As System.Windows.Forms.RadioButton
+    Friend WithEvents rbCotizacion2Compra As System.Windows.Forms.RadioButton
+    Friend WithEvents TxtMoneda21 As TxtMoneda.TxtMoneda
+End Class
+End Namespace

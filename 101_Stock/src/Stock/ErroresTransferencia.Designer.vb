@@ -1,0 +1,215 @@
+Namespace Stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class ErroresTransferencia
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents txtCantidad As System.Windows.Forms.TextBox
+    Friend WithEvents txtNumProducto As System.Windows.Forms.TextBox
+    Friend WithEvents btnEliminar As System.Windows.Forms.Button
+    Friend WithEvents btnAgregar As System.Windows.Forms.Button
+    Friend WithEvents txtDescripcion As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Producto As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents dgErrores As System.Windows.Forms.DataGrid
+    Friend WithEvents cmdCancelar As System.Windows.Forms.Button
+    Friend WithEvents cmdAceptar As System.Windows.Forms.Button
+    Friend WithEvents lblDesproducto As System.Windows.Forms.Label
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.txtCantidad = New System.Windows.Forms.TextBox()
+        Me.txtNumProducto = New System.Windows.Forms.TextBox()
+        Me.btnEliminar = New System.Windows.Forms.Button()
+        Me.btnAgregar = New System.Windows.Forms.Button()
+        Me.txtDescripcion = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Producto = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.dgErrores = New System.Windows.Forms.DataGrid()
+        Me.cmdCancelar = New System.Windows.Forms.Button()
+        Me.cmdAceptar = New System.Windows.Forms.Button()
+        Me.lblDesproducto = New System.Windows.Forms.Label()
+        CType(Me.dgErrores, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'txtCantidad
+        '
+        Me.txtCantidad.Location = New System.Drawing.Point(39, 100)
+        Me.txtCantidad.Name = "txtCantidad"
+        Me.txtCantidad.Size = New System.Drawing.Size(72, 20)
+        Me.txtCantidad.TabIndex = 597
+        Me.txtCantidad.Text = "txtCantidad"
+        '
+        'txtNumProducto
+        '
+        Me.txtNumProducto.Location = New System.Drawing.Point(40, 48)
+        Me.txtNumProducto.Name = "txtNumProducto"
+        Me.txtNumProducto.TabIndex = 591
+        Me.txtNumProducto.Text = "txtNumProducto"
+        '
+        'btnEliminar
+        '
+        Me.btnEliminar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnEliminar.BackColor = System.Drawing.Color.Transparent
+        Me.btnEliminar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btnEliminar.ForeColor = System.Drawing.Color.SteelBlue
+        Me.btnEliminar.Location = New System.Drawing.Point(777, 136)
+        Me.btnEliminar.Name = "btnEliminar"
+        Me.btnEliminar.Size = New System.Drawing.Size(88, 24)
+        Me.btnEliminar.TabIndex = 596
+        Me.btnEliminar.Text = "Eliminar"
+        '
+        'btnAgregar
+        '
+        Me.btnAgregar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnAgregar.BackColor = System.Drawing.Color.Transparent
+        Me.btnAgregar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btnAgregar.ForeColor = System.Drawing.Color.SteelBlue
+        Me.btnAgregar.Location = New System.Drawing.Point(776, 104)
+        Me.btnAgregar.Name = "btnAgregar"
+        Me.btnAgregar.Size = New System.Drawing.Size(88, 24)
+        Me.btnAgregar.TabIndex = 595
+        Me.btnAgregar.Text = "Agregar"
+        '
+        'txtDescripcion
+        '
+        Me.txtDescripcion.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtDescripcion.BackColor = System.Drawing.Color.White
+        Me.txtDescripcion.Location = New System.Drawing.Point(40, 136)
+        Me.txtDescripcion.MaxLength = 120
+        Me.txtDescripcion.Name = "txtDescripcion"
+        Me.txtDescripcion.Size = New System.Drawing.Size(730, 20)
+        Me.txtDescripcion.TabIndex = 589
+        Me.txtDescripcion.Text = "txtDescripcion"
+        '
+        'Label2
+        '
+        Me.Label2.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label2.BackColor = System.Drawing.Color.Transparent
+        Me.Label2.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label2.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label2.Location = New System.Drawing.Point(40, 120)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(458, 20)
+        Me.Label2.TabIndex = 590
+        Me.Label2.Text = "Descripcion del Error"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Producto
+        '
+        Me.Producto.BackColor = System.Drawing.Color.Transparent
+        Me.Producto.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Producto.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Producto.Location = New System.Drawing.Point(39, 20)
+        Me.Producto.Name = "Producto"
+        Me.Producto.Size = New System.Drawing.Size(96, 20)
+        Me.Producto.TabIndex = 592
+        Me.Producto.Text = "Producto"
+        Me.Producto.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label1
+        '
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label1.Location = New System.Drawing.Point(39, 76)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(128, 20)
+        Me.Label1.TabIndex = 593
+        Me.Label1.Text = "Cantidad"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'dgErrores
+        '
+        Me.dgErrores.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgErrores.DataMember = ""
+        Me.dgErrores.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.dgErrores.Location = New System.Drawing.Point(39, 167)
+        Me.dgErrores.Name = "dgErrores"
+        Me.dgErrores.ParentRowsVisible = False
+        Me.dgErrores.ReadOnly = True
+        Me.dgErrores.RowHeadersVisible = False
+        Me.dgErrores.Size = New System.Drawing.Size(824, 168)
+        Me.dgErrores.TabIndex = 594
+        '
+        'cmdCancelar
+        '
+        Me.cmdCancelar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.cmdCancelar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdCancelar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdCancelar.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdCancelar.Location = New System.Drawing.Point(39, 348)
+        Me.cmdCancelar.Name = "cmdCancelar"
+        Me.cmdCancelar.Size = New System.Drawing.Size(401, 32)
+        Me.cmdCancelar.TabIndex = 588
+        Me.cmdCancelar.Text = "&Cancelar"
+        '
+        'cmdAceptar
+        '
+        Me.cmdAceptar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdAceptar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdAceptar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdAceptar.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdAceptar.Location = New System.Drawing.Point(456, 348)
+        Me.cmdAceptar.Name = "cmdAceptar"
+        Me.cmdAceptar.Size = New System.Drawing.Size(400, 32)
+        Me.cmdAceptar.TabIndex = 587
+        Me.cmdAceptar.Text = "&Grabar"
+        '
+        'lblDesproducto
+        '
+        Me.lblDesproducto.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lblDesproducto.BackColor = System.Drawing.Color.Transparent
+        Me.lblDesproducto.Cursor = System.Windows.Forms.Cursors.Default
+        Me.lblDesproducto.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.lblDesproducto.Location = New System.Drawing.Point(152, 48)
+        Me.lblDesproducto.Name = "lblDesproducto"
+        Me.lblDesproducto.Size = New System.Drawing.Size(368, 24)
+        Me.lblDesproducto.TabIndex = 598
+        Me.lblDesproducto.Text = "lblDesproducto"
+        Me.lblDesproducto.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'ErroresDeposito
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(904, 401)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.lblDesproducto)
+        Me.Controls.Add(Me.txtCantidad)
+        Me.Controls.Add(Me.txtNumProducto)
+        Me.Controls.Add(Me.btnEliminar)
+        Me.Controls.Add(Me.btnAgregar)
+        Me.Controls.Add(Me.txtDescripcion)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Producto)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.dgErrores)
+        Me.Controls.Add(Me.cmdCancelar)
+        Me.Controls.Add(Me.cmdAceptar)
+        Me.Name = "ErroresDeposito"
+        Me.Text = "Controlador"
+        CType(Me.dgErrores, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class
+End Namespace

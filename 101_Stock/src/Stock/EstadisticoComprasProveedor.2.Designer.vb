@@ -1,0 +1,6 @@
+Namespace Stock
+Partial Class EstadisticoComprasProveedor
+    Inherits MetroFramework.Forms.MetroForm
+
+End Class
+End Namespace

@@ -1,0 +1,752 @@
+Namespace Stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class MantenimientoListaVendedorComision
+    Inherits System.Windows.Forms.Form
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents TopLeftColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents BottomRightColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cmdUltimo As System.Windows.Forms.Button
+    Friend WithEvents cmdSiguiente As System.Windows.Forms.Button
+    Friend WithEvents cmdAnterior As System.Windows.Forms.Button
+    Friend WithEvents cmdPrimero As System.Windows.Forms.Button
+    Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Linea1 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Tool As System.Windows.Forms.ToolTip
+    Friend WithEvents cmdEliminar As System.Windows.Forms.Button
+    Friend WithEvents cmdbuscar As System.Windows.Forms.Button
+    Friend WithEvents dGPrecio As System.Windows.Forms.DataGrid
+    Friend WithEvents TxtMoneda1 As TxtMoneda.TxtMoneda
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda2 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda3 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents cmdGrilla As System.Windows.Forms.PictureBox
+    Friend WithEvents cmdNuevoPre As System.Windows.Forms.PictureBox
+    Friend WithEvents cmdGrabarPre As System.Windows.Forms.PictureBox
+    Friend WithEvents cmdEliminarPre As System.Windows.Forms.PictureBox
+    Friend WithEvents TextBox19 As System.Windows.Forms.TextBox
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label74 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Fecha1 As Fecha.Fecha
+    Friend WithEvents Fecha2 As Fecha.Fecha
+    Friend WithEvents TxtMoneda4 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(MantenimientoListaVendedorComision))
+        Me.TextBox1 = New System.Windows.Forms.TextBox
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.TopLeftColor = New LaMarvin.Windows.Forms.ColorPicker
+        Me.BottomRightColor = New LaMarvin.Windows.Forms.ColorPicker
+        Me.cmdUltimo = New System.Windows.Forms.Button
+        Me.cmdSiguiente = New System.Windows.Forms.Button
+        Me.cmdAnterior = New System.Windows.Forms.Button
+        Me.cmdPrimero = New System.Windows.Forms.Button
+        Me.TextBox5 = New System.Windows.Forms.TextBox
+        Me.Label10 = New System.Windows.Forms.Label
+        Me.Label11 = New System.Windows.Forms.Label
+        Me.Label8 = New System.Windows.Forms.Label
+        Me.Linea1 = New System.Windows.Forms.Label
+        Me.dGPrecio = New System.Windows.Forms.DataGrid
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.Label9 = New System.Windows.Forms.Label
+        Me.Label13 = New System.Windows.Forms.Label
+        Me.Tool = New System.Windows.Forms.ToolTip(Me.components)
+        Me.cmdEliminar = New System.Windows.Forms.Button
+        Me.cmdbuscar = New System.Windows.Forms.Button
+        Me.TxtMoneda1 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TextBox2 = New System.Windows.Forms.TextBox
+        Me.Label15 = New System.Windows.Forms.Label
+        Me.TxtMoneda2 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda3 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label16 = New System.Windows.Forms.Label
+        Me.Label17 = New System.Windows.Forms.Label
+        Me.Label18 = New System.Windows.Forms.Label
+        Me.TextBox3 = New System.Windows.Forms.TextBox
+        Me.Label20 = New System.Windows.Forms.Label
+        Me.cmdGrilla = New System.Windows.Forms.PictureBox
+        Me.cmdNuevoPre = New System.Windows.Forms.PictureBox
+        Me.cmdGrabarPre = New System.Windows.Forms.PictureBox
+        Me.cmdEliminarPre = New System.Windows.Forms.PictureBox
+        Me.TextBox19 = New System.Windows.Forms.TextBox
+        Me.Label37 = New System.Windows.Forms.Label
+        Me.Label74 = New System.Windows.Forms.Label
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.TextBox4 = New System.Windows.Forms.TextBox
+        Me.Label14 = New System.Windows.Forms.Label
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.Fecha1 = New Fecha.Fecha
+        Me.Fecha2 = New Fecha.Fecha
+        Me.TxtMoneda4 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.Button1 = New System.Windows.Forms.Button
+        Me.Button2 = New System.Windows.Forms.Button
+        CType(Me.dGPrecio, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cmdGrilla, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cmdNuevoPre, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cmdGrabarPre, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cmdEliminarPre, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'TextBox1
+        '
+        Me.TextBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox1.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TextBox1.Location = New System.Drawing.Point(200, 8)
+        Me.TextBox1.MaxLength = 25
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(328, 26)
+        Me.TextBox1.TabIndex = 3
+        Me.TextBox1.Text = "TEXTBOX1"
+        '
+        'Label1
+        '
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label1.Location = New System.Drawing.Point(32, 8)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(160, 20)
+        Me.Label1.TabIndex = 119
+        Me.Label1.Text = "Label1"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label2
+        '
+        Me.Label2.BackColor = System.Drawing.Color.Transparent
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(130, 38)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(398, 56)
+        Me.Label2.TabIndex = 120
+        Me.Label2.Text = "Label2"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'TopLeftColor
+        '
+        Me.TopLeftColor.Color = System.Drawing.SystemColors.Control
+        Me.TopLeftColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
+        Me.TopLeftColor.ForeColor = System.Drawing.Color.Cyan
+        Me.TopLeftColor.Location = New System.Drawing.Point(0, 0)
+        Me.TopLeftColor.Name = "TopLeftColor"
+        Me.TopLeftColor.Size = New System.Drawing.Size(12, 12)
+        Me.TopLeftColor.TabIndex = 18
+        Me.TopLeftColor.Text = "ColorPicker1"
+        Me.TopLeftColor.TextDisplayed = False
+        '
+        'BottomRightColor
+        '
+        Me.BottomRightColor.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.BottomRightColor.Color = System.Drawing.SystemColors.Control
+        Me.BottomRightColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
+        Me.BottomRightColor.ForeColor = System.Drawing.Color.Cyan
+        Me.BottomRightColor.Location = New System.Drawing.Point(981, 495)
+        Me.BottomRightColor.Name = "BottomRightColor"
+        Me.BottomRightColor.Size = New System.Drawing.Size(12, 12)
+        Me.BottomRightColor.TabIndex = 17
+        Me.BottomRightColor.Text = "ColorPicker1"
+        Me.BottomRightColor.TextDisplayed = False
+        '
+        'cmdUltimo
+        '
+        Me.cmdUltimo.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdUltimo.BackColor = System.Drawing.Color.Transparent
+        Me.cmdUltimo.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdUltimo.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdUltimo.Location = New System.Drawing.Point(879, 80)
+        Me.cmdUltimo.Name = "cmdUltimo"
+        Me.cmdUltimo.Size = New System.Drawing.Size(96, 23)
+        Me.cmdUltimo.TabIndex = 13
+        Me.cmdUltimo.Text = "&Ultimo"
+        Me.cmdUltimo.UseVisualStyleBackColor = False
+        '
+        'cmdSiguiente
+        '
+        Me.cmdSiguiente.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdSiguiente.BackColor = System.Drawing.Color.Transparent
+        Me.cmdSiguiente.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdSiguiente.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdSiguiente.Location = New System.Drawing.Point(879, 56)
+        Me.cmdSiguiente.Name = "cmdSiguiente"
+        Me.cmdSiguiente.Size = New System.Drawing.Size(96, 23)
+        Me.cmdSiguiente.TabIndex = 12
+        Me.cmdSiguiente.Text = "&Siguiente"
+        Me.cmdSiguiente.UseVisualStyleBackColor = False
+        '
+        'cmdAnterior
+        '
+        Me.cmdAnterior.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdAnterior.BackColor = System.Drawing.Color.Transparent
+        Me.cmdAnterior.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdAnterior.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdAnterior.Location = New System.Drawing.Point(879, 32)
+        Me.cmdAnterior.Name = "cmdAnterior"
+        Me.cmdAnterior.Size = New System.Drawing.Size(96, 23)
+        Me.cmdAnterior.TabIndex = 11
+        Me.cmdAnterior.Text = "&Anterior"
+        Me.cmdAnterior.UseVisualStyleBackColor = False
+        '
+        'cmdPrimero
+        '
+        Me.cmdPrimero.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdPrimero.BackColor = System.Drawing.Color.Transparent
+        Me.cmdPrimero.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdPrimero.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdPrimero.Location = New System.Drawing.Point(879, 8)
+        Me.cmdPrimero.Name = "cmdPrimero"
+        Me.cmdPrimero.Size = New System.Drawing.Size(96, 23)
+        Me.cmdPrimero.TabIndex = 10
+        Me.cmdPrimero.Text = "&Primero"
+        Me.cmdPrimero.UseVisualStyleBackColor = False
+        '
+        'TextBox5
+        '
+        Me.TextBox5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox5.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox5.Location = New System.Drawing.Point(253, 168)
+        Me.TextBox5.MaxLength = 10
+        Me.TextBox5.Name = "TextBox5"
+        Me.TextBox5.Size = New System.Drawing.Size(100, 20)
+        Me.TextBox5.TabIndex = 4
+        Me.TextBox5.Text = "TEXTBOX5"
+        '
+        'Label10
+        '
+        Me.Label10.BackColor = System.Drawing.Color.Transparent
+        Me.Label10.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label10.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label10.Location = New System.Drawing.Point(12, 191)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(233, 23)
+        Me.Label10.TabIndex = 23
+        Me.Label10.Text = "Porcentaje de Comision por Venta Contado"
+        Me.Label10.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label11
+        '
+        Me.Label11.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label11.BackColor = System.Drawing.Color.DarkSeaGreen
+        Me.Label11.Location = New System.Drawing.Point(15, 136)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(959, 3)
+        Me.Label11.TabIndex = 16
+        '
+        'Label8
+        '
+        Me.Label8.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label8.BackColor = System.Drawing.Color.DarkSeaGreen
+        Me.Label8.Location = New System.Drawing.Point(975, 136)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(3, 348)
+        Me.Label8.TabIndex = 515
+        '
+        'Linea1
+        '
+        Me.Linea1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Linea1.BackColor = System.Drawing.Color.DarkSeaGreen
+        Me.Linea1.Location = New System.Drawing.Point(15, 136)
+        Me.Linea1.Name = "Linea1"
+        Me.Linea1.Size = New System.Drawing.Size(3, 348)
+        Me.Linea1.TabIndex = 514
+        '
+        'dGPrecio
+        '
+        Me.dGPrecio.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dGPrecio.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.dGPrecio.CaptionBackColor = System.Drawing.Color.DarkSeaGreen
+        Me.dGPrecio.DataMember = ""
+        Me.dGPrecio.FlatMode = True
+        Me.dGPrecio.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.dGPrecio.Location = New System.Drawing.Point(23, 263)
+        Me.dGPrecio.Name = "dGPrecio"
+        Me.dGPrecio.Size = New System.Drawing.Size(946, 225)
+        Me.dGPrecio.TabIndex = 15
+        '
+        'Label6
+        '
+        Me.Label6.BackColor = System.Drawing.Color.Transparent
+        Me.Label6.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label6.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label6.Location = New System.Drawing.Point(111, 165)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(136, 23)
+        Me.Label6.TabIndex = 19
+        Me.Label6.Text = "Lista de Precio"
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label9
+        '
+        Me.Label9.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label9.BackColor = System.Drawing.Color.DarkSeaGreen
+        Me.Label9.Location = New System.Drawing.Point(16, 486)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(959, 3)
+        Me.Label9.TabIndex = 522
+        '
+        'Label13
+        '
+        Me.Label13.BackColor = System.Drawing.Color.Transparent
+        Me.Label13.Location = New System.Drawing.Point(357, 168)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(312, 23)
+        Me.Label13.TabIndex = 523
+        Me.Label13.Text = "Label13"
+        Me.Label13.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'cmdEliminar
+        '
+        Me.cmdEliminar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdEliminar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdEliminar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdEliminar.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdEliminar.Location = New System.Drawing.Point(784, 8)
+        Me.cmdEliminar.Name = "cmdEliminar"
+        Me.cmdEliminar.Size = New System.Drawing.Size(96, 23)
+        Me.cmdEliminar.TabIndex = 9
+        Me.cmdEliminar.Text = "Eliminar"
+        Me.cmdEliminar.UseVisualStyleBackColor = False
+        '
+        'cmdbuscar
+        '
+        Me.cmdbuscar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdbuscar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdbuscar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdbuscar.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdbuscar.Location = New System.Drawing.Point(879, 104)
+        Me.cmdbuscar.Name = "cmdbuscar"
+        Me.cmdbuscar.Size = New System.Drawing.Size(96, 23)
+        Me.cmdbuscar.TabIndex = 14
+        Me.cmdbuscar.Text = "Buscar"
+        Me.cmdbuscar.UseVisualStyleBackColor = False
+        '
+        'TxtMoneda1
+        '
+        Me.TxtMoneda1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda1.Location = New System.Drawing.Point(253, 191)
+        Me.TxtMoneda1.Name = "TxtMoneda1"
+        Me.TxtMoneda1.Size = New System.Drawing.Size(100, 20)
+        Me.TxtMoneda1.TabIndex = 8
+        Me.TxtMoneda1.Text = "TxtMoneda1"
+        Me.TxtMoneda1.TxtMonedaBase = "0"
+        Me.TxtMoneda1.TxtMonedaDecimales = Nothing
+        '
+        'TextBox2
+        '
+        Me.TextBox2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox2.Location = New System.Drawing.Point(200, 296)
+        Me.TextBox2.Name = "TextBox2"
+        Me.TextBox2.Size = New System.Drawing.Size(100, 20)
+        Me.TextBox2.TabIndex = 27
+        Me.TextBox2.Text = "TextBox2"
+        Me.TextBox2.Visible = False
+        '
+        'Label15
+        '
+        Me.Label15.BackColor = System.Drawing.Color.Transparent
+        Me.Label15.Location = New System.Drawing.Point(48, 296)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(144, 23)
+        Me.Label15.TabIndex = 24
+        Me.Label15.Text = "Label15"
+        Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label15.Visible = False
+        '
+        'TxtMoneda2
+        '
+        Me.TxtMoneda2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda2.Location = New System.Drawing.Point(200, 320)
+        Me.TxtMoneda2.Name = "TxtMoneda2"
+        Me.TxtMoneda2.Size = New System.Drawing.Size(100, 20)
+        Me.TxtMoneda2.TabIndex = 28
+        Me.TxtMoneda2.Text = "TxtMoneda2"
+        Me.TxtMoneda2.TxtMonedaBase = "0"
+        Me.TxtMoneda2.TxtMonedaDecimales = "2"
+        Me.TxtMoneda2.Visible = False
+        '
+        'TxtMoneda3
+        '
+        Me.TxtMoneda3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda3.Location = New System.Drawing.Point(200, 344)
+        Me.TxtMoneda3.Name = "TxtMoneda3"
+        Me.TxtMoneda3.Size = New System.Drawing.Size(100, 20)
+        Me.TxtMoneda3.TabIndex = 29
+        Me.TxtMoneda3.Text = "TxtMoneda3"
+        Me.TxtMoneda3.TxtMonedaBase = "0"
+        Me.TxtMoneda3.TxtMonedaDecimales = "2"
+        Me.TxtMoneda3.Visible = False
+        '
+        'Label16
+        '
+        Me.Label16.BackColor = System.Drawing.Color.Transparent
+        Me.Label16.Location = New System.Drawing.Point(56, 320)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(136, 23)
+        Me.Label16.TabIndex = 25
+        Me.Label16.Text = "Label16"
+        Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label16.Visible = False
+        '
+        'Label17
+        '
+        Me.Label17.BackColor = System.Drawing.Color.Transparent
+        Me.Label17.Location = New System.Drawing.Point(48, 344)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(144, 23)
+        Me.Label17.TabIndex = 26
+        Me.Label17.Text = "Label17"
+        Me.Label17.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label17.Visible = False
+        '
+        'Label18
+        '
+        Me.Label18.BackColor = System.Drawing.Color.Transparent
+        Me.Label18.Location = New System.Drawing.Point(304, 296)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(384, 23)
+        Me.Label18.TabIndex = 30
+        Me.Label18.Text = "Label18"
+        Me.Label18.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Label18.Visible = False
+        '
+        'TextBox3
+        '
+        Me.TextBox3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox3.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox3.Location = New System.Drawing.Point(552, 336)
+        Me.TextBox3.Name = "TextBox3"
+        Me.TextBox3.Size = New System.Drawing.Size(100, 20)
+        Me.TextBox3.TabIndex = 528
+        Me.TextBox3.Text = "TEXTBOX3"
+        '
+        'Label20
+        '
+        Me.Label20.BackColor = System.Drawing.Color.Transparent
+        Me.Label20.Location = New System.Drawing.Point(392, 336)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(152, 23)
+        Me.Label20.TabIndex = 527
+        Me.Label20.Text = "Vigencia Desde"
+        Me.Label20.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'cmdGrilla
+        '
+        Me.cmdGrilla.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdGrilla.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.cmdGrilla.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.cmdGrilla.Image = CType(resources.GetObject("cmdGrilla.Image"), System.Drawing.Image)
+        Me.cmdGrilla.Location = New System.Drawing.Point(869, 144)
+        Me.cmdGrilla.Name = "cmdGrilla"
+        Me.cmdGrilla.Size = New System.Drawing.Size(25, 25)
+        Me.cmdGrilla.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.cmdGrilla.TabIndex = 531
+        Me.cmdGrilla.TabStop = False
+        '
+        'cmdNuevoPre
+        '
+        Me.cmdNuevoPre.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdNuevoPre.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.cmdNuevoPre.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.cmdNuevoPre.Image = CType(resources.GetObject("cmdNuevoPre.Image"), System.Drawing.Image)
+        Me.cmdNuevoPre.Location = New System.Drawing.Point(893, 144)
+        Me.cmdNuevoPre.Name = "cmdNuevoPre"
+        Me.cmdNuevoPre.Size = New System.Drawing.Size(25, 25)
+        Me.cmdNuevoPre.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.cmdNuevoPre.TabIndex = 532
+        Me.cmdNuevoPre.TabStop = False
+        '
+        'cmdGrabarPre
+        '
+        Me.cmdGrabarPre.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdGrabarPre.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.cmdGrabarPre.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.cmdGrabarPre.Image = CType(resources.GetObject("cmdGrabarPre.Image"), System.Drawing.Image)
+        Me.cmdGrabarPre.Location = New System.Drawing.Point(917, 144)
+        Me.cmdGrabarPre.Name = "cmdGrabarPre"
+        Me.cmdGrabarPre.Size = New System.Drawing.Size(25, 25)
+        Me.cmdGrabarPre.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.cmdGrabarPre.TabIndex = 533
+        Me.cmdGrabarPre.TabStop = False
+        '
+        'cmdEliminarPre
+        '
+        Me.cmdEliminarPre.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdEliminarPre.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.cmdEliminarPre.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.cmdEliminarPre.Image = CType(resources.GetObject("cmdEliminarPre.Image"), System.Drawing.Image)
+        Me.cmdEliminarPre.Location = New System.Drawing.Point(942, 144)
+        Me.cmdEliminarPre.Name = "cmdEliminarPre"
+        Me.cmdEliminarPre.Size = New System.Drawing.Size(25, 25)
+        Me.cmdEliminarPre.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.cmdEliminarPre.TabIndex = 534
+        Me.cmdEliminarPre.TabStop = False
+        '
+        'TextBox19
+        '
+        Me.TextBox19.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox19.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox19.Location = New System.Drawing.Point(202, 319)
+        Me.TextBox19.MaxLength = 10
+        Me.TextBox19.Name = "TextBox19"
+        Me.TextBox19.Size = New System.Drawing.Size(98, 20)
+        Me.TextBox19.TabIndex = 535
+        Me.TextBox19.Text = "TEXTBOX19"
+        '
+        'Label37
+        '
+        Me.Label37.BackColor = System.Drawing.Color.Transparent
+        Me.Label37.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label37.Location = New System.Drawing.Point(36, 319)
+        Me.Label37.Name = "Label37"
+        Me.Label37.Size = New System.Drawing.Size(160, 20)
+        Me.Label37.TabIndex = 536
+        Me.Label37.Text = "Proveedor"
+        Me.Label37.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label74
+        '
+        Me.Label74.BackColor = System.Drawing.Color.Transparent
+        Me.Label74.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label74.Location = New System.Drawing.Point(306, 319)
+        Me.Label74.Name = "Label74"
+        Me.Label74.Size = New System.Drawing.Size(312, 20)
+        Me.Label74.TabIndex = 537
+        Me.Label74.Text = "Label74"
+        Me.Label74.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label4
+        '
+        Me.Label4.BackColor = System.Drawing.Color.Transparent
+        Me.Label4.Location = New System.Drawing.Point(357, 146)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(253, 23)
+        Me.Label4.TabIndex = 540
+        Me.Label4.Text = "Label4"
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TextBox4
+        '
+        Me.TextBox4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox4.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox4.Location = New System.Drawing.Point(253, 146)
+        Me.TextBox4.MaxLength = 25
+        Me.TextBox4.Name = "TextBox4"
+        Me.TextBox4.Size = New System.Drawing.Size(100, 20)
+        Me.TextBox4.TabIndex = 539
+        Me.TextBox4.Text = "TEXTBOX4"
+        '
+        'Label14
+        '
+        Me.Label14.BackColor = System.Drawing.Color.Transparent
+        Me.Label14.Location = New System.Drawing.Point(93, 146)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(152, 23)
+        Me.Label14.TabIndex = 538
+        Me.Label14.Text = "Producto"
+        Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label3
+        '
+        Me.Label3.BackColor = System.Drawing.Color.Transparent
+        Me.Label3.Location = New System.Drawing.Point(95, 237)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(152, 23)
+        Me.Label3.TabIndex = 543
+        Me.Label3.Text = "Hasta Fecha"
+        Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label5
+        '
+        Me.Label5.BackColor = System.Drawing.Color.Transparent
+        Me.Label5.Location = New System.Drawing.Point(92, 214)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(152, 23)
+        Me.Label5.TabIndex = 541
+        Me.Label5.Text = "Desde Fecha"
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Fecha1
+        '
+        Me.Fecha1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Fecha1.FechaDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.Fecha1.Location = New System.Drawing.Point(253, 214)
+        Me.Fecha1.MaxLength = 10
+        Me.Fecha1.Name = "Fecha1"
+        Me.Fecha1.Size = New System.Drawing.Size(100, 20)
+        Me.Fecha1.TabIndex = 544
+        Me.Fecha1.Text = "Fecha1"
+        '
+        'Fecha2
+        '
+        Me.Fecha2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Fecha2.FechaDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.Fecha2.Location = New System.Drawing.Point(253, 237)
+        Me.Fecha2.MaxLength = 10
+        Me.Fecha2.Name = "Fecha2"
+        Me.Fecha2.Size = New System.Drawing.Size(100, 20)
+        Me.Fecha2.TabIndex = 545
+        Me.Fecha2.Text = "Fecha2"
+        '
+        'TxtMoneda4
+        '
+        Me.TxtMoneda4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda4.Location = New System.Drawing.Point(597, 191)
+        Me.TxtMoneda4.Name = "TxtMoneda4"
+        Me.TxtMoneda4.Size = New System.Drawing.Size(100, 20)
+        Me.TxtMoneda4.TabIndex = 546
+        Me.TxtMoneda4.Text = "TxtMoneda4"
+        Me.TxtMoneda4.TxtMonedaBase = "0"
+        Me.TxtMoneda4.TxtMonedaDecimales = Nothing
+        '
+        'Label7
+        '
+        Me.Label7.BackColor = System.Drawing.Color.Transparent
+        Me.Label7.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label7.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label7.Location = New System.Drawing.Point(377, 195)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(212, 23)
+        Me.Label7.TabIndex = 547
+        Me.Label7.Text = "Porcentaje de Comision por Cobranzas Credito"
+        Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Button1
+        '
+        Me.Button1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Button1.BackColor = System.Drawing.Color.Transparent
+        Me.Button1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Button1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Button1.ForeColor = System.Drawing.Color.SteelBlue
+        Me.Button1.Location = New System.Drawing.Point(869, 195)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(100, 62)
+        Me.Button1.TabIndex = 548
+        Me.Button1.Text = "Insercion Masiva de registros segun parámetros"
+        Me.Button1.UseVisualStyleBackColor = False
+        '
+        'Button2
+        '
+        Me.Button2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Button2.BackColor = System.Drawing.Color.Transparent
+        Me.Button2.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Button2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Button2.ForeColor = System.Drawing.Color.SteelBlue
+        Me.Button2.Location = New System.Drawing.Point(784, 32)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(96, 71)
+        Me.Button2.TabIndex = 549
+        Me.Button2.Text = "Control de Comisiones Por Fecha"
+        Me.Button2.UseVisualStyleBackColor = False
+        '
+        'MantenimientoListaVendedorComision
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(991, 506)
+        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.TxtMoneda4)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.Fecha2)
+        Me.Controls.Add(Me.Fecha1)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.TextBox4)
+        Me.Controls.Add(Me.Label14)
+        Me.Controls.Add(Me.cmdEliminarPre)
+        Me.Controls.Add(Me.cmdGrabarPre)
+        Me.Controls.Add(Me.cmdNuevoPre)
+        Me.Controls.Add(Me.cmdGrilla)
+        Me.Controls.Add(Me.dGPrecio)
+        Me.Controls.Add(Me.TxtMoneda3)
+        Me.Controls.Add(Me.TxtMoneda2)
+        Me.Controls.Add(Me.TextBox2)
+        Me.Controls.Add(Me.TxtMoneda1)
+        Me.Controls.Add(Me.TextBox5)
+        Me.Controls.Add(Me.TextBox1)
+        Me.Controls.Add(Me.TextBox3)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.Label13)
+        Me.Controls.Add(Me.Label18)
+        Me.Controls.Add(Me.Label17)
+        Me.Controls.Add(Me.Label16)
+        Me.Controls.Add(Me.Label15)
+        Me.Controls.Add(Me.cmdEliminar)
+        Me.Controls.Add(Me.cmdbuscar)
+        Me.Controls.Add(Me.Label9)
+        Me.Controls.Add(Me.Label11)
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.Linea1)
+        Me.Controls.Add(Me.cmdUltimo)
+        Me.Controls.Add(Me.cmdSiguiente)
+        Me.Controls.Add(Me.cmdAnterior)
+        Me.Controls.Add(Me.cmdPrimero)
+        Me.Controls.Add(Me.BottomRightColor)
+        Me.Controls.Add(Me.TopLeftColor)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label10)
+        Me.Controls.Add(Me.Label20)
+        Me.Controls.Add(Me.TextBox19)
+        Me.Controls.Add(Me.Label37)
+        Me.Controls.Add(Me.Label74)
+        Me.KeyPreview = True
+        Me.Name = "MantenimientoListaVendedorComision"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Listas por Proveedor/Comision"
+        CType(Me.dGPrecio, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cmdGrilla, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cmdNuevoPre, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cmdGrabarPre, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cmdEliminarPre, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+End Class
+End Namespace

@@ -1,0 +1,75 @@
+Namespace Stock
+Partial Class MovimientoHabitacion2
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tlpPrincipal As TableLayoutPanel
+    Friend WithEvents tlpSuperior As TableLayoutPanel
+    Friend WithEvents grpHabitacion As GroupBox
+    Friend WithEvents tlpDatosHabitacion As TableLayoutPanel
+    Friend WithEvents lblHabitacionTexto As Label
+    Friend WithEvents lblNumeroHabitacion As Label
+    Friend WithEvents lblVehiculoTexto As Label
+    Friend WithEvents cmbVehiculo As ComboBox
+    Friend WithEvents lblPersonasTexto As Label
+    Friend WithEvents cmbPersonas As ComboBox
+    Friend WithEvents btnDormida As Button
+    Friend WithEvents lblHoraEntradaTexto As Label
+    Friend WithEvents lblHoraEntrada As Label
+    Friend WithEvents lblHoraActualTexto As Label
+    Friend WithEvents lblHoraActual As Label
+    Friend WithEvents lblTiempoTranscurridoTexto As Label
+    Friend WithEvents lblTiempoTranscurrido As Label
+    Friend WithEvents lblTarifaTexto As Label
+    Friend WithEvents lblTarifaBase As Label
+    Friend WithEvents lblTiempoBaseTexto As Label
+    Friend WithEvents lblTiempoBase As Label
+    Friend WithEvents lblAdicionalTexto As Label
+    Friend WithEvents lblPrecioAdicional As Label
+    Friend WithEvents grpResumen As GroupBox
+    Friend WithEvents tlpResumen As TableLayoutPanel
+    Friend WithEvents lblConceptoTitulo As Label
+    Friend WithEvents lblImporteTitulo As Label
+    Friend WithEvents lblResumenHabitacionTexto As Label
+    Friend WithEvents lblTotalHabitacion As Label
+    Friend WithEvents lblResumenAdicionalesTexto As Label
+    Friend WithEvents lblTotalAdicionales As Label
+    Friend WithEvents lblResumenDormidaTexto As Label
+    Friend WithEvents lblTotalDormida As Label
+    Friend WithEvents lblResumenConsumoTexto As Label
+    Friend WithEvents lblTotalConsumo As Label
+    Friend WithEvents lblTotalTexto As Label
+    Friend WithEvents lblTotalGeneral As Label
+    Friend WithEvents grpDetalleConsumo As GroupBox
+    Friend WithEvents tlpDetalleConsumo As TableLayoutPanel
+    Friend WithEvents dgvDetalleConsumo As DataGridView
+    Friend WithEvents pnlTotalConsumoDetalle As Panel
+    Friend WithEvents lblTotalConsumoDetalleTexto As Label
+    Friend WithEvents lblTotalConsumoDetalle As Label
+    Friend WithEvents tlpCentro As TableLayoutPanel
+    Friend WithEvents pnlCategorias As Panel
+    Friend WithEvents lblTituloCategorias As Label
+    Friend WithEvents lstCategorias As ListBox
+    Friend WithEvents pnlProductos As Panel
+    Friend WithEvents lblTituloProductos As Label
+    Friend WithEvents dgvProductos As DataGridView
+    Friend WithEvents colCodProducto As DataGridViewTextBoxColumn
+    Friend WithEvents colProducto As DataGridViewTextBoxColumn
+    Friend WithEvents colStock As DataGridViewTextBoxColumn
+    Friend WithEvents colPrecio As DataGridViewTextBoxColumn
+    Friend WithEvents colMenos As DataGridViewButtonColumn
+    Friend WithEvents colMas As DataGridViewButtonColumn
+    Friend WithEvents colCantidad As DataGridViewTextBoxColumn
+    Friend WithEvents grpCobro As GroupBox
+    Friend WithEvents tlpCobro As TableLayoutPanel
+    Friend WithEvents pnlTotalCobrar As Panel
+    Friend WithEvents lblTituloTotalCobrar As Label
+    Friend WithEvents lblTotalCobrar As Label
+    Friend WithEvents grpNuevoCobro As GroupBox
+    Friend WithEvents tlpNuevoCobro As TableLayoutPanel
+    Friend WithEvents lblFormaCobroTexto As Label
+    Friend WithEvents cmbFormaCobro As ComboBox
+    Friend WithEvents lblImporteCobroTexto As Label
+    Friend WithEvents txtImporteCobro As TextBox
+    Friend WithEvents btnAgregarCobro As Button
+End Class
+End Namespace

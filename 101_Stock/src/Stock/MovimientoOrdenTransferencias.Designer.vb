@@ -1,0 +1,662 @@
+Namespace stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class MovimientoOrdenTransferencias
+    Inherits System.Windows.Forms.Form
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+    Friend WithEvents cmdLimpiar As System.Windows.Forms.Button
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox16 As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Tool As System.Windows.Forms.ToolTip
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents TopLeftColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents WinPopup1 As WinPopup.WinPopup
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents TextBox10 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox8 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox7 As vbWindowsUI.FlatComboBox
+    Friend WithEvents BottomRightColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox3 As vbWindowsUI.FlatCheckBox
+    Friend WithEvents cmdMostrar As System.Windows.Forms.Button
+    Friend WithEvents TextBox15 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox9 As System.Windows.Forms.TextBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents CheckBox6 As vbWindowsUI.FlatCheckBox
+    Friend WithEvents CheckBox5 As vbWindowsUI.FlatCheckBox
+    Friend WithEvents CheckBox4 As vbWindowsUI.FlatCheckBox
+    Friend WithEvents ComboBox3 As vbWindowsUI.FlatComboBox
+    Friend WithEvents ComboBox2 As vbWindowsUI.FlatComboBox
+    Friend WithEvents ComboBox1 As vbWindowsUI.FlatComboBox
+    Friend WithEvents cmdLimpiar3 As System.Windows.Forms.Button
+    Friend WithEvents cmdLimpiar2 As System.Windows.Forms.Button
+    Friend WithEvents cmdLimpiar1 As System.Windows.Forms.Button
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
+    'Se puede modificar usando el Diseñador de Windows Forms.  
+    'No lo modifique con el editor de código.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.cmdLimpiar = New System.Windows.Forms.Button()
+        Me.Label30 = New System.Windows.Forms.Label()
+        Me.Label37 = New System.Windows.Forms.Label()
+        Me.TextBox1 = New System.Windows.Forms.TextBox()
+        Me.TextBox2 = New System.Windows.Forms.TextBox()
+        Me.TextBox16 = New System.Windows.Forms.TextBox()
+        Me.Label18 = New System.Windows.Forms.Label()
+        Me.Tool = New System.Windows.Forms.ToolTip(Me.components)
+        Me.Label12 = New System.Windows.Forms.Label()
+        Me.Label25 = New System.Windows.Forms.Label()
+        Me.Label22 = New System.Windows.Forms.Label()
+        Me.TopLeftColor = New LaMarvin.Windows.Forms.ColorPicker()
+        Me.WinPopup1 = New WinPopup.WinPopup()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.TextBox10 = New System.Windows.Forms.TextBox()
+        Me.TextBox8 = New System.Windows.Forms.TextBox()
+        Me.TextBox7 = New System.Windows.Forms.TextBox()
+        Me.Label33 = New System.Windows.Forms.Label()
+        Me.ComboBox7 = New vbWindowsUI.FlatComboBox()
+        Me.BottomRightColor = New LaMarvin.Windows.Forms.ColorPicker()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.Label21 = New System.Windows.Forms.Label()
+        Me.CheckBox3 = New vbWindowsUI.FlatCheckBox()
+        Me.cmdMostrar = New System.Windows.Forms.Button()
+        Me.TextBox15 = New System.Windows.Forms.TextBox()
+        Me.TextBox9 = New System.Windows.Forms.TextBox()
+        Me.Label34 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.CheckBox6 = New vbWindowsUI.FlatCheckBox()
+        Me.CheckBox5 = New vbWindowsUI.FlatCheckBox()
+        Me.CheckBox4 = New vbWindowsUI.FlatCheckBox()
+        Me.ComboBox3 = New vbWindowsUI.FlatComboBox()
+        Me.ComboBox2 = New vbWindowsUI.FlatComboBox()
+        Me.ComboBox1 = New vbWindowsUI.FlatComboBox()
+        Me.cmdLimpiar3 = New System.Windows.Forms.Button()
+        Me.cmdLimpiar2 = New System.Windows.Forms.Button()
+        Me.cmdLimpiar1 = New System.Windows.Forms.Button()
+        Me.Label15 = New System.Windows.Forms.Label()
+        Me.Label16 = New System.Windows.Forms.Label()
+        Me.Label14 = New System.Windows.Forms.Label()
+        Me.Label13 = New System.Windows.Forms.Label()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.GroupBox1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'cmdLimpiar
+        '
+        Me.cmdLimpiar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdLimpiar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdLimpiar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdLimpiar.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdLimpiar.Location = New System.Drawing.Point(736, 48)
+        Me.cmdLimpiar.Name = "cmdLimpiar"
+        Me.cmdLimpiar.Size = New System.Drawing.Size(96, 23)
+        Me.cmdLimpiar.TabIndex = 274
+        Me.cmdLimpiar.Text = "&Limpiar"
+        '
+        'Label30
+        '
+        Me.Label30.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.Label30.BackColor = System.Drawing.Color.Transparent
+        Me.Label30.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label30.Location = New System.Drawing.Point(520, 72)
+        Me.Label30.Name = "Label30"
+        Me.Label30.Size = New System.Drawing.Size(184, 20)
+        Me.Label30.TabIndex = 288
+        Me.Label30.Text = "Label30"
+        Me.Label30.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label37
+        '
+        Me.Label37.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.Label37.BackColor = System.Drawing.Color.Transparent
+        Me.Label37.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label37.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label37.Location = New System.Drawing.Point(520, 144)
+        Me.Label37.Name = "Label37"
+        Me.Label37.Size = New System.Drawing.Size(184, 20)
+        Me.Label37.TabIndex = 291
+        Me.Label37.Text = "Label37"
+        Me.Label37.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TextBox1
+        '
+        Me.TextBox1.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.TextBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox1.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox1.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox1.Location = New System.Drawing.Point(124, 72)
+        Me.TextBox1.MaxLength = 5
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(80, 20)
+        Me.TextBox1.TabIndex = 264
+        Me.TextBox1.Text = "TEXTBOX1"
+        '
+        'TextBox2
+        '
+        Me.TextBox2.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.TextBox2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox2.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox2.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox2.Location = New System.Drawing.Point(432, 72)
+        Me.TextBox2.MaxLength = 5
+        Me.TextBox2.Name = "TextBox2"
+        Me.TextBox2.Size = New System.Drawing.Size(80, 20)
+        Me.TextBox2.TabIndex = 265
+        Me.TextBox2.Text = "TEXTBOX2"
+        '
+        'TextBox16
+        '
+        Me.TextBox16.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.TextBox16.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox16.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox16.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox16.Location = New System.Drawing.Point(432, 144)
+        Me.TextBox16.MaxLength = 10
+        Me.TextBox16.Name = "TextBox16"
+        Me.TextBox16.Size = New System.Drawing.Size(80, 20)
+        Me.TextBox16.TabIndex = 271
+        Me.TextBox16.Text = "TEXTBOX16"
+        '
+        'Label18
+        '
+        Me.Label18.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.Label18.BackColor = System.Drawing.Color.Transparent
+        Me.Label18.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label18.Location = New System.Drawing.Point(212, 72)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(212, 20)
+        Me.Label18.TabIndex = 284
+        Me.Label18.Text = "Label18"
+        Me.Label18.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label12
+        '
+        Me.Label12.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.Label12.BackColor = System.Drawing.Color.Transparent
+        Me.Label12.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label12.Location = New System.Drawing.Point(124, 48)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(80, 20)
+        Me.Label12.TabIndex = 278
+        Me.Label12.Text = "Label12"
+        Me.Label12.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label25
+        '
+        Me.Label25.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.Label25.BackColor = System.Drawing.Color.Transparent
+        Me.Label25.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label25.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label25.Location = New System.Drawing.Point(212, 144)
+        Me.Label25.Name = "Label25"
+        Me.Label25.Size = New System.Drawing.Size(212, 20)
+        Me.Label25.TabIndex = 287
+        Me.Label25.Text = "Label25"
+        Me.Label25.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label22
+        '
+        Me.Label22.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.Label22.BackColor = System.Drawing.Color.Transparent
+        Me.Label22.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label22.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label22.Location = New System.Drawing.Point(212, 120)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(212, 20)
+        Me.Label22.TabIndex = 286
+        Me.Label22.Text = "Label22"
+        Me.Label22.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TopLeftColor
+        '
+        Me.TopLeftColor.Color = System.Drawing.Color.SteelBlue
+        Me.TopLeftColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
+        Me.TopLeftColor.ForeColor = System.Drawing.Color.Cyan
+        Me.TopLeftColor.Location = New System.Drawing.Point(0, 0)
+        Me.TopLeftColor.Name = "TopLeftColor"
+        Me.TopLeftColor.Size = New System.Drawing.Size(12, 13)
+        Me.TopLeftColor.TabIndex = 277
+        Me.TopLeftColor.Text = "ColorPicker1"
+        Me.TopLeftColor.TextDisplayed = False
+        '
+        'WinPopup1
+        '
+        Me.WinPopup1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.WinPopup1.BackColor = System.Drawing.SystemColors.ActiveCaption
+        Me.WinPopup1.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.WinPopup1.Location = New System.Drawing.Point(592, 288)
+        Me.WinPopup1.Name = "WinPopup1"
+        Me.WinPopup1.Size = New System.Drawing.Size(224, 96)
+        Me.WinPopup1.TabIndex = 292
+        Me.WinPopup1.Visible = False
+        Me.WinPopup1.WinPopupAutoHide = False
+        Me.WinPopup1.WinPopupAutoShow = False
+        Me.WinPopup1.WinPopupGosth = False
+        Me.WinPopup1.WinPopupGosthSpeed = 25
+        '
+        'Label5
+        '
+        Me.Label5.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.Label5.BackColor = System.Drawing.Color.Transparent
+        Me.Label5.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label5.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label5.Location = New System.Drawing.Point(-12, 120)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(130, 20)
+        Me.Label5.TabIndex = 282
+        Me.Label5.Text = "Label5"
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label1
+        '
+        Me.Label1.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label1.Location = New System.Drawing.Point(-12, 72)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(130, 20)
+        Me.Label1.TabIndex = 280
+        Me.Label1.Text = "Label1"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox10
+        '
+        Me.TextBox10.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.TextBox10.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox10.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox10.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox10.Location = New System.Drawing.Point(432, 120)
+        Me.TextBox10.MaxLength = 5
+        Me.TextBox10.Name = "TextBox10"
+        Me.TextBox10.Size = New System.Drawing.Size(80, 20)
+        Me.TextBox10.TabIndex = 269
+        Me.TextBox10.Text = "TEXTBOX10"
+        '
+        'TextBox8
+        '
+        Me.TextBox8.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.TextBox8.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox8.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox8.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox8.Location = New System.Drawing.Point(432, 96)
+        Me.TextBox8.MaxLength = 5
+        Me.TextBox8.Name = "TextBox8"
+        Me.TextBox8.Size = New System.Drawing.Size(80, 20)
+        Me.TextBox8.TabIndex = 267
+        Me.TextBox8.Text = "TEXTBOX8"
+        '
+        'TextBox7
+        '
+        Me.TextBox7.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.TextBox7.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox7.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox7.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox7.Location = New System.Drawing.Point(124, 96)
+        Me.TextBox7.MaxLength = 5
+        Me.TextBox7.Name = "TextBox7"
+        Me.TextBox7.Size = New System.Drawing.Size(80, 20)
+        Me.TextBox7.TabIndex = 266
+        Me.TextBox7.Text = "TEXTBOX7"
+        '
+        'Label33
+        '
+        Me.Label33.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.Label33.BackColor = System.Drawing.Color.Transparent
+        Me.Label33.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label33.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label33.Location = New System.Drawing.Point(520, 96)
+        Me.Label33.Name = "Label33"
+        Me.Label33.Size = New System.Drawing.Size(184, 20)
+        Me.Label33.TabIndex = 289
+        Me.Label33.Text = "Label33"
+        Me.Label33.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'ComboBox7
+        '
+        Me.ComboBox7.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ComboBox7.Location = New System.Drawing.Point(712, 184)
+        Me.ComboBox7.Name = "ComboBox7"
+        Me.ComboBox7.Size = New System.Drawing.Size(120, 21)
+        Me.ComboBox7.TabIndex = 293
+        '
+        'BottomRightColor
+        '
+        Me.BottomRightColor.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.BottomRightColor.Color = System.Drawing.Color.PapayaWhip
+        Me.BottomRightColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
+        Me.BottomRightColor.Location = New System.Drawing.Point(828, 394)
+        Me.BottomRightColor.Name = "BottomRightColor"
+        Me.BottomRightColor.Size = New System.Drawing.Size(12, 12)
+        Me.BottomRightColor.TabIndex = 276
+        Me.BottomRightColor.Text = "ColorPicker1"
+        Me.BottomRightColor.TextDisplayed = False
+        '
+        'Label8
+        '
+        Me.Label8.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.Label8.BackColor = System.Drawing.Color.Transparent
+        Me.Label8.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label8.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label8.Location = New System.Drawing.Point(-12, 144)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(130, 20)
+        Me.Label8.TabIndex = 283
+        Me.Label8.Text = "Label8"
+        Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label21
+        '
+        Me.Label21.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.Label21.BackColor = System.Drawing.Color.Transparent
+        Me.Label21.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label21.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label21.Location = New System.Drawing.Point(212, 96)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(212, 20)
+        Me.Label21.TabIndex = 285
+        Me.Label21.Text = "Label21"
+        Me.Label21.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'CheckBox3
+        '
+        Me.CheckBox3.BackColor = System.Drawing.Color.Transparent
+        Me.CheckBox3.Location = New System.Drawing.Point(712, 88)
+        Me.CheckBox3.Name = "CheckBox3"
+        Me.CheckBox3.Size = New System.Drawing.Size(136, 40)
+        Me.CheckBox3.TabIndex = 275
+        Me.CheckBox3.Text = "CheckBox3"
+        '
+        'cmdMostrar
+        '
+        Me.cmdMostrar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdMostrar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdMostrar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdMostrar.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdMostrar.Location = New System.Drawing.Point(736, 24)
+        Me.cmdMostrar.Name = "cmdMostrar"
+        Me.cmdMostrar.Size = New System.Drawing.Size(96, 23)
+        Me.cmdMostrar.TabIndex = 273
+        Me.cmdMostrar.Text = "&Mostrar"
+        '
+        'TextBox15
+        '
+        Me.TextBox15.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.TextBox15.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox15.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox15.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox15.Location = New System.Drawing.Point(124, 144)
+        Me.TextBox15.MaxLength = 10
+        Me.TextBox15.Name = "TextBox15"
+        Me.TextBox15.Size = New System.Drawing.Size(80, 20)
+        Me.TextBox15.TabIndex = 270
+        Me.TextBox15.Text = "TEXTBOX15"
+        '
+        'TextBox9
+        '
+        Me.TextBox9.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.TextBox9.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox9.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox9.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox9.Location = New System.Drawing.Point(124, 120)
+        Me.TextBox9.MaxLength = 5
+        Me.TextBox9.Name = "TextBox9"
+        Me.TextBox9.Size = New System.Drawing.Size(80, 20)
+        Me.TextBox9.TabIndex = 268
+        Me.TextBox9.Text = "TEXTBOX9"
+        '
+        'Label34
+        '
+        Me.Label34.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.Label34.BackColor = System.Drawing.Color.Transparent
+        Me.Label34.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label34.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label34.Location = New System.Drawing.Point(520, 120)
+        Me.Label34.Name = "Label34"
+        Me.Label34.Size = New System.Drawing.Size(184, 20)
+        Me.Label34.TabIndex = 290
+        Me.Label34.Text = "Label34"
+        Me.Label34.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label4
+        '
+        Me.Label4.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.Label4.BackColor = System.Drawing.Color.Transparent
+        Me.Label4.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label4.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label4.Location = New System.Drawing.Point(-12, 96)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(130, 20)
+        Me.Label4.TabIndex = 281
+        Me.Label4.Text = "Label4"
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.GroupBox1.BackColor = System.Drawing.Color.Transparent
+        Me.GroupBox1.Controls.Add(Me.CheckBox6)
+        Me.GroupBox1.Controls.Add(Me.CheckBox5)
+        Me.GroupBox1.Controls.Add(Me.CheckBox4)
+        Me.GroupBox1.Controls.Add(Me.ComboBox3)
+        Me.GroupBox1.Controls.Add(Me.ComboBox2)
+        Me.GroupBox1.Controls.Add(Me.ComboBox1)
+        Me.GroupBox1.Controls.Add(Me.cmdLimpiar3)
+        Me.GroupBox1.Controls.Add(Me.cmdLimpiar2)
+        Me.GroupBox1.Controls.Add(Me.cmdLimpiar1)
+        Me.GroupBox1.Controls.Add(Me.Label15)
+        Me.GroupBox1.Controls.Add(Me.Label16)
+        Me.GroupBox1.Controls.Add(Me.Label14)
+        Me.GroupBox1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.GroupBox1.Location = New System.Drawing.Point(123, 176)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(432, 104)
+        Me.GroupBox1.TabIndex = 272
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "Ordenado por"
+        '
+        'CheckBox6
+        '
+        Me.CheckBox6.Location = New System.Drawing.Point(352, 72)
+        Me.CheckBox6.Name = "CheckBox6"
+        Me.CheckBox6.Size = New System.Drawing.Size(56, 20)
+        Me.CheckBox6.TabIndex = 10
+        Me.CheckBox6.Text = "FlatCheckBox1"
+        '
+        'CheckBox5
+        '
+        Me.CheckBox5.Location = New System.Drawing.Point(352, 48)
+        Me.CheckBox5.Name = "CheckBox5"
+        Me.CheckBox5.Size = New System.Drawing.Size(56, 20)
+        Me.CheckBox5.TabIndex = 8
+        Me.CheckBox5.Text = "FlatCheckBox1"
+        '
+        'CheckBox4
+        '
+        Me.CheckBox4.Location = New System.Drawing.Point(352, 24)
+        Me.CheckBox4.Name = "CheckBox4"
+        Me.CheckBox4.Size = New System.Drawing.Size(56, 20)
+        Me.CheckBox4.TabIndex = 6
+        Me.CheckBox4.Text = "FlatCheckBox1"
+        '
+        'ComboBox3
+        '
+        Me.ComboBox3.Location = New System.Drawing.Point(96, 72)
+        Me.ComboBox3.Name = "ComboBox3"
+        Me.ComboBox3.Size = New System.Drawing.Size(208, 21)
+        Me.ComboBox3.TabIndex = 4
+        '
+        'ComboBox2
+        '
+        Me.ComboBox2.Location = New System.Drawing.Point(96, 48)
+        Me.ComboBox2.Name = "ComboBox2"
+        Me.ComboBox2.Size = New System.Drawing.Size(208, 21)
+        Me.ComboBox2.TabIndex = 2
+        '
+        'ComboBox1
+        '
+        Me.ComboBox1.Location = New System.Drawing.Point(96, 24)
+        Me.ComboBox1.Name = "ComboBox1"
+        Me.ComboBox1.Size = New System.Drawing.Size(208, 21)
+        Me.ComboBox1.TabIndex = 0
+        '
+        'cmdLimpiar3
+        '
+        Me.cmdLimpiar3.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdLimpiar3.Location = New System.Drawing.Point(312, 72)
+        Me.cmdLimpiar3.Name = "cmdLimpiar3"
+        Me.cmdLimpiar3.Size = New System.Drawing.Size(30, 20)
+        Me.cmdLimpiar3.TabIndex = 16
+        Me.cmdLimpiar3.Text = "Button3"
+        '
+        'cmdLimpiar2
+        '
+        Me.cmdLimpiar2.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdLimpiar2.Location = New System.Drawing.Point(312, 48)
+        Me.cmdLimpiar2.Name = "cmdLimpiar2"
+        Me.cmdLimpiar2.Size = New System.Drawing.Size(30, 20)
+        Me.cmdLimpiar2.TabIndex = 14
+        Me.cmdLimpiar2.Text = "Button2"
+        '
+        'cmdLimpiar1
+        '
+        Me.cmdLimpiar1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdLimpiar1.Location = New System.Drawing.Point(312, 24)
+        Me.cmdLimpiar1.Name = "cmdLimpiar1"
+        Me.cmdLimpiar1.Size = New System.Drawing.Size(30, 20)
+        Me.cmdLimpiar1.TabIndex = 12
+        Me.cmdLimpiar1.Text = "Button1"
+        '
+        'Label15
+        '
+        Me.Label15.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label15.Location = New System.Drawing.Point(8, 48)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(85, 20)
+        Me.Label15.TabIndex = 21
+        Me.Label15.Text = "Label15"
+        Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label16
+        '
+        Me.Label16.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label16.Location = New System.Drawing.Point(8, 72)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(85, 20)
+        Me.Label16.TabIndex = 22
+        Me.Label16.Text = "Label16"
+        Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label14
+        '
+        Me.Label14.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label14.Location = New System.Drawing.Point(8, 24)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(85, 20)
+        Me.Label14.TabIndex = 20
+        Me.Label14.Text = "Label14"
+        Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label13
+        '
+        Me.Label13.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.Label13.BackColor = System.Drawing.Color.Transparent
+        Me.Label13.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label13.Location = New System.Drawing.Point(432, 48)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(80, 20)
+        Me.Label13.TabIndex = 279
+        Me.Label13.Text = "Label13"
+        Me.Label13.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label9
+        '
+        Me.Label9.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label9.BackColor = System.Drawing.Color.Transparent
+        Me.Label9.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label9.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label9.Location = New System.Drawing.Point(712, 144)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(120, 40)
+        Me.Label9.TabIndex = 294
+        Me.Label9.Text = "Label9"
+        Me.Label9.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'MovimientoOrdenTransferencias
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(840, 406)
+        Me.Controls.Add(Me.cmdLimpiar)
+        Me.Controls.Add(Me.Label30)
+        Me.Controls.Add(Me.Label37)
+        Me.Controls.Add(Me.TextBox1)
+        Me.Controls.Add(Me.TextBox2)
+        Me.Controls.Add(Me.TextBox16)
+        Me.Controls.Add(Me.TextBox10)
+        Me.Controls.Add(Me.TextBox8)
+        Me.Controls.Add(Me.TextBox7)
+        Me.Controls.Add(Me.TextBox15)
+        Me.Controls.Add(Me.TextBox9)
+        Me.Controls.Add(Me.Label18)
+        Me.Controls.Add(Me.Label12)
+        Me.Controls.Add(Me.Label25)
+        Me.Controls.Add(Me.Label22)
+        Me.Controls.Add(Me.TopLeftColor)
+        Me.Controls.Add(Me.WinPopup1)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.Label33)
+        Me.Controls.Add(Me.ComboBox7)
+        Me.Controls.Add(Me.BottomRightColor)
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.Label21)
+        Me.Controls.Add(Me.CheckBox3)
+        Me.Controls.Add(Me.cmdMostrar)
+        Me.Controls.Add(Me.Label34)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.Label13)
+        Me.Controls.Add(Me.Label9)
+        Me.Name = "MovimientoOrdenTransferencias"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Movimiento de Orden Transferencias de Productos"
+        Me.GroupBox1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class
+End Namespace

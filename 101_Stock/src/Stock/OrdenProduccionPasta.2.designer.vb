@@ -1,0 +1,6 @@
+Namespace Stock
+Partial Class OrdenProduccionPasta
+    Inherits System.Windows.Forms.Form
+
+End Class
+End Namespace

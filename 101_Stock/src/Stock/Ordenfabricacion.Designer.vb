@@ -1,0 +1,912 @@
+Namespace Stock
+Partial Class Ordenfabricacion
+    Inherits System.Windows.Forms.Form
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Ordenfabricacion))
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.cmdEliminar = New System.Windows.Forms.Button
+        Me.cmdNuevo = New System.Windows.Forms.Button
+        Me.cmdPrimero = New System.Windows.Forms.Button
+        Me.cmdBuscar = New System.Windows.Forms.Button
+        Me.cmdCancelar = New System.Windows.Forms.Button
+        Me.cmdGrabar = New System.Windows.Forms.Button
+        Me.cmdModificar = New System.Windows.Forms.Button
+        Me.cmdUltimo = New System.Windows.Forms.Button
+        Me.cmdSiguiente = New System.Windows.Forms.Button
+        Me.cmdAnterior = New System.Windows.Forms.Button
+        Me.Volcar2 = New System.Windows.Forms.PictureBox
+        Me.Borrar2 = New System.Windows.Forms.PictureBox
+        Me.TopLeftColor = New LaMarvin.Windows.Forms.ColorPicker
+        Me.BottomRightColor = New LaMarvin.Windows.Forms.ColorPicker
+        Me.Panel2 = New System.Windows.Forms.Panel
+        Me.Label18 = New System.Windows.Forms.Label
+        Me.TxtMoneda12 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TextBox6 = New System.Windows.Forms.TextBox
+        Me.TxtMoneda2 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda19 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.TxtMoneda18 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label28 = New System.Windows.Forms.Label
+        Me.Label29 = New System.Windows.Forms.Label
+        Me.TxtMoneda6 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda4 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda3 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label13 = New System.Windows.Forms.Label
+        Me.Label11 = New System.Windows.Forms.Label
+        Me.Label10 = New System.Windows.Forms.Label
+        Me.Label8 = New System.Windows.Forms.Label
+        Me.TextBox9 = New System.Windows.Forms.TextBox
+        Me.Volcar1 = New System.Windows.Forms.PictureBox
+        Me.Borrar1 = New System.Windows.Forms.PictureBox
+        Me.dgDetalle = New System.Windows.Forms.DataGrid
+        Me.txtFocus = New System.Windows.Forms.TextBox
+        Me.Fecha1 = New Fecha.Fecha
+        Me.TxtMoneda15 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TextBox10 = New System.Windows.Forms.TextBox
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.Label9 = New System.Windows.Forms.Label
+        Me.Label12 = New System.Windows.Forms.Label
+        Me.WinPopup1 = New WinPopup.WinPopup
+        Me.TextBox7 = New System.Windows.Forms.TextBox
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.TextBox2 = New System.Windows.Forms.TextBox
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.Label82 = New System.Windows.Forms.Label
+        Me.TextBox1 = New System.Windows.Forms.TextBox
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.Label14 = New System.Windows.Forms.Label
+        Me.TxtMoneda7 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label15 = New System.Windows.Forms.Label
+        Me.Label16 = New System.Windows.Forms.Label
+        Me.TextBox3 = New System.Windows.Forms.TextBox
+        Me.TxtMoneda1 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TextBox4 = New System.Windows.Forms.TextBox
+        Me.TextBox5 = New System.Windows.Forms.TextBox
+        Me.TextBox8 = New System.Windows.Forms.TextBox
+        Me.TxtMoneda5 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TextBox11 = New System.Windows.Forms.TextBox
+        Me.Label17 = New System.Windows.Forms.Label
+        CType(Me.Volcar2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Borrar2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Panel2.SuspendLayout()
+        CType(Me.Volcar1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Borrar1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.dgDetalle, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'cmdEliminar
+        '
+        Me.cmdEliminar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdEliminar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdEliminar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdEliminar.Image = CType(resources.GetObject("cmdEliminar.Image"), System.Drawing.Image)
+        Me.cmdEliminar.Location = New System.Drawing.Point(3, 132)
+        Me.cmdEliminar.Name = "cmdEliminar"
+        Me.cmdEliminar.Size = New System.Drawing.Size(35, 35)
+        Me.cmdEliminar.TabIndex = 4
+        Me.ToolTip1.SetToolTip(Me.cmdEliminar, "Eliminar un Comprobante")
+        Me.cmdEliminar.UseVisualStyleBackColor = False
+        '
+        'cmdNuevo
+        '
+        Me.cmdNuevo.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdNuevo.BackColor = System.Drawing.Color.Transparent
+        Me.cmdNuevo.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdNuevo.Image = CType(resources.GetObject("cmdNuevo.Image"), System.Drawing.Image)
+        Me.cmdNuevo.Location = New System.Drawing.Point(3, 4)
+        Me.cmdNuevo.Name = "cmdNuevo"
+        Me.cmdNuevo.Size = New System.Drawing.Size(35, 35)
+        Me.cmdNuevo.TabIndex = 0
+        Me.ToolTip1.SetToolTip(Me.cmdNuevo, "Crear un nuevo Comprobante")
+        Me.cmdNuevo.UseVisualStyleBackColor = False
+        '
+        'cmdPrimero
+        '
+        Me.cmdPrimero.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdPrimero.BackColor = System.Drawing.Color.Transparent
+        Me.cmdPrimero.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdPrimero.Image = CType(resources.GetObject("cmdPrimero.Image"), System.Drawing.Image)
+        Me.cmdPrimero.Location = New System.Drawing.Point(35, 4)
+        Me.cmdPrimero.Name = "cmdPrimero"
+        Me.cmdPrimero.Size = New System.Drawing.Size(35, 35)
+        Me.cmdPrimero.TabIndex = 5
+        Me.ToolTip1.SetToolTip(Me.cmdPrimero, "Ir al primer registro")
+        Me.cmdPrimero.UseVisualStyleBackColor = False
+        '
+        'cmdBuscar
+        '
+        Me.cmdBuscar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdBuscar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdBuscar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdBuscar.Image = CType(resources.GetObject("cmdBuscar.Image"), System.Drawing.Image)
+        Me.cmdBuscar.Location = New System.Drawing.Point(35, 132)
+        Me.cmdBuscar.Name = "cmdBuscar"
+        Me.cmdBuscar.Size = New System.Drawing.Size(35, 35)
+        Me.cmdBuscar.TabIndex = 9
+        Me.ToolTip1.SetToolTip(Me.cmdBuscar, "Buscar Comprobante")
+        Me.cmdBuscar.UseVisualStyleBackColor = False
+        '
+        'cmdCancelar
+        '
+        Me.cmdCancelar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdCancelar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdCancelar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdCancelar.Image = CType(resources.GetObject("cmdCancelar.Image"), System.Drawing.Image)
+        Me.cmdCancelar.Location = New System.Drawing.Point(3, 100)
+        Me.cmdCancelar.Name = "cmdCancelar"
+        Me.cmdCancelar.Size = New System.Drawing.Size(35, 35)
+        Me.cmdCancelar.TabIndex = 3
+        Me.ToolTip1.SetToolTip(Me.cmdCancelar, "Cancelar la acción actual")
+        Me.cmdCancelar.UseVisualStyleBackColor = False
+        '
+        'cmdGrabar
+        '
+        Me.cmdGrabar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdGrabar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdGrabar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdGrabar.Image = CType(resources.GetObject("cmdGrabar.Image"), System.Drawing.Image)
+        Me.cmdGrabar.Location = New System.Drawing.Point(3, 68)
+        Me.cmdGrabar.Name = "cmdGrabar"
+        Me.cmdGrabar.Size = New System.Drawing.Size(35, 36)
+        Me.cmdGrabar.TabIndex = 2
+        Me.cmdGrabar.Tag = ""
+        Me.ToolTip1.SetToolTip(Me.cmdGrabar, "Grabar el Comprobante")
+        Me.cmdGrabar.UseVisualStyleBackColor = False
+        '
+        'cmdModificar
+        '
+        Me.cmdModificar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdModificar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdModificar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdModificar.Image = CType(resources.GetObject("cmdModificar.Image"), System.Drawing.Image)
+        Me.cmdModificar.Location = New System.Drawing.Point(3, 36)
+        Me.cmdModificar.Name = "cmdModificar"
+        Me.cmdModificar.Size = New System.Drawing.Size(35, 35)
+        Me.cmdModificar.TabIndex = 1
+        Me.ToolTip1.SetToolTip(Me.cmdModificar, "Modificar un Comprobante")
+        Me.cmdModificar.UseVisualStyleBackColor = False
+        '
+        'cmdUltimo
+        '
+        Me.cmdUltimo.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdUltimo.BackColor = System.Drawing.Color.Transparent
+        Me.cmdUltimo.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdUltimo.Image = CType(resources.GetObject("cmdUltimo.Image"), System.Drawing.Image)
+        Me.cmdUltimo.Location = New System.Drawing.Point(35, 100)
+        Me.cmdUltimo.Name = "cmdUltimo"
+        Me.cmdUltimo.Size = New System.Drawing.Size(35, 35)
+        Me.cmdUltimo.TabIndex = 8
+        Me.ToolTip1.SetToolTip(Me.cmdUltimo, "Ir al últmo registro")
+        Me.cmdUltimo.UseVisualStyleBackColor = False
+        '
+        'cmdSiguiente
+        '
+        Me.cmdSiguiente.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdSiguiente.BackColor = System.Drawing.Color.Transparent
+        Me.cmdSiguiente.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdSiguiente.Image = CType(resources.GetObject("cmdSiguiente.Image"), System.Drawing.Image)
+        Me.cmdSiguiente.Location = New System.Drawing.Point(35, 68)
+        Me.cmdSiguiente.Name = "cmdSiguiente"
+        Me.cmdSiguiente.Size = New System.Drawing.Size(35, 35)
+        Me.cmdSiguiente.TabIndex = 7
+        Me.ToolTip1.SetToolTip(Me.cmdSiguiente, "Ir al registro siguiente")
+        Me.cmdSiguiente.UseVisualStyleBackColor = False
+        '
+        'cmdAnterior
+        '
+        Me.cmdAnterior.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdAnterior.BackColor = System.Drawing.Color.Transparent
+        Me.cmdAnterior.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdAnterior.Image = CType(resources.GetObject("cmdAnterior.Image"), System.Drawing.Image)
+        Me.cmdAnterior.Location = New System.Drawing.Point(35, 36)
+        Me.cmdAnterior.Name = "cmdAnterior"
+        Me.cmdAnterior.Size = New System.Drawing.Size(35, 35)
+        Me.cmdAnterior.TabIndex = 6
+        Me.ToolTip1.SetToolTip(Me.cmdAnterior, "Ir al registro anterior")
+        Me.cmdAnterior.UseVisualStyleBackColor = False
+        '
+        'Volcar2
+        '
+        Me.Volcar2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Volcar2.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Volcar2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Volcar2.Image = CType(resources.GetObject("Volcar2.Image"), System.Drawing.Image)
+        Me.Volcar2.Location = New System.Drawing.Point(758, 268)
+        Me.Volcar2.Name = "Volcar2"
+        Me.Volcar2.Size = New System.Drawing.Size(32, 28)
+        Me.Volcar2.TabIndex = 415
+        Me.Volcar2.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.Volcar2, "Agregar detalle")
+        '
+        'Borrar2
+        '
+        Me.Borrar2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Borrar2.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Borrar2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Borrar2.Image = CType(resources.GetObject("Borrar2.Image"), System.Drawing.Image)
+        Me.Borrar2.Location = New System.Drawing.Point(757, 296)
+        Me.Borrar2.Name = "Borrar2"
+        Me.Borrar2.Size = New System.Drawing.Size(34, 30)
+        Me.Borrar2.TabIndex = 417
+        Me.Borrar2.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.Borrar2, "Eliminar Detalle")
+        '
+        'TopLeftColor
+        '
+        Me.TopLeftColor.Location = New System.Drawing.Point(0, 0)
+        Me.TopLeftColor.Name = "TopLeftColor"
+        Me.TopLeftColor.Size = New System.Drawing.Size(0, 0)
+        Me.TopLeftColor.TabIndex = 595
+        '
+        'BottomRightColor
+        '
+        Me.BottomRightColor.Location = New System.Drawing.Point(0, 0)
+        Me.BottomRightColor.Name = "BottomRightColor"
+        Me.BottomRightColor.Size = New System.Drawing.Size(0, 0)
+        Me.BottomRightColor.TabIndex = 596
+        '
+        'Panel2
+        '
+        Me.Panel2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel2.BackColor = System.Drawing.Color.Transparent
+        Me.Panel2.Controls.Add(Me.cmdEliminar)
+        Me.Panel2.Controls.Add(Me.cmdCancelar)
+        Me.Panel2.Controls.Add(Me.cmdGrabar)
+        Me.Panel2.Controls.Add(Me.cmdNuevo)
+        Me.Panel2.Controls.Add(Me.cmdPrimero)
+        Me.Panel2.Controls.Add(Me.cmdBuscar)
+        Me.Panel2.Controls.Add(Me.cmdModificar)
+        Me.Panel2.Controls.Add(Me.cmdUltimo)
+        Me.Panel2.Controls.Add(Me.cmdSiguiente)
+        Me.Panel2.Controls.Add(Me.cmdAnterior)
+        Me.Panel2.Location = New System.Drawing.Point(717, 5)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(72, 171)
+        Me.Panel2.TabIndex = 0
+        '
+        'Label18
+        '
+        Me.Label18.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label18.BackColor = System.Drawing.Color.Transparent
+        Me.Label18.Location = New System.Drawing.Point(437, 552)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(168, 23)
+        Me.Label18.TabIndex = 463
+        Me.Label18.Text = "Total"
+        Me.Label18.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtMoneda12
+        '
+        Me.TxtMoneda12.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda12.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda12.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtMoneda12.Location = New System.Drawing.Point(618, 552)
+        Me.TxtMoneda12.Name = "TxtMoneda12"
+        Me.TxtMoneda12.ReadOnly = True
+        Me.TxtMoneda12.Size = New System.Drawing.Size(147, 20)
+        Me.TxtMoneda12.TabIndex = 459
+        Me.TxtMoneda12.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda12.TxtMonedaBase = "0"
+        Me.TxtMoneda12.TxtMonedaDecimales = Nothing
+        '
+        'TextBox6
+        '
+        Me.TextBox6.BackColor = System.Drawing.SystemColors.Window
+        Me.TextBox6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox6.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox6.Location = New System.Drawing.Point(590, 99)
+        Me.TextBox6.MaxLength = 5
+        Me.TextBox6.Name = "TextBox6"
+        Me.TextBox6.ReadOnly = True
+        Me.TextBox6.Size = New System.Drawing.Size(104, 20)
+        Me.TextBox6.TabIndex = 8
+        Me.TextBox6.Text = "TEXTBOX6"
+        Me.TextBox6.Visible = False
+        '
+        'TxtMoneda2
+        '
+        Me.TxtMoneda2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda2.Location = New System.Drawing.Point(16, 296)
+        Me.TxtMoneda2.Name = "TxtMoneda2"
+        Me.TxtMoneda2.Size = New System.Drawing.Size(183, 20)
+        Me.TxtMoneda2.TabIndex = 478
+        Me.TxtMoneda2.Text = "TxtMoneda2"
+        Me.TxtMoneda2.TxtMonedaBase = "0"
+        Me.TxtMoneda2.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda19
+        '
+        Me.TxtMoneda19.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda19.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda19.Location = New System.Drawing.Point(410, 224)
+        Me.TxtMoneda19.Name = "TxtMoneda19"
+        Me.TxtMoneda19.Size = New System.Drawing.Size(70, 20)
+        Me.TxtMoneda19.TabIndex = 12
+        Me.TxtMoneda19.Text = "TxtMoneda19"
+        Me.TxtMoneda19.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda19.TxtMonedaBase = "0"
+        Me.TxtMoneda19.TxtMonedaDecimales = Nothing
+        '
+        'Label4
+        '
+        Me.Label4.BackColor = System.Drawing.Color.Transparent
+        Me.Label4.Location = New System.Drawing.Point(-30, 2)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(176, 23)
+        Me.Label4.TabIndex = 7
+        Me.Label4.Text = "fecha"
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtMoneda18
+        '
+        Me.TxtMoneda18.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda18.Location = New System.Drawing.Point(16, 344)
+        Me.TxtMoneda18.Name = "TxtMoneda18"
+        Me.TxtMoneda18.Size = New System.Drawing.Size(183, 20)
+        Me.TxtMoneda18.TabIndex = 466
+        Me.TxtMoneda18.Text = "TxtMoneda18"
+        Me.TxtMoneda18.TxtMonedaBase = "0"
+        Me.TxtMoneda18.TxtMonedaDecimales = Nothing
+        '
+        'Label28
+        '
+        Me.Label28.BackColor = System.Drawing.Color.Transparent
+        Me.Label28.Location = New System.Drawing.Point(-26, 54)
+        Me.Label28.Name = "Label28"
+        Me.Label28.Size = New System.Drawing.Size(176, 23)
+        Me.Label28.TabIndex = 458
+        Me.Label28.Text = "Tipo de Prenda"
+        Me.Label28.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label29
+        '
+        Me.Label29.BackColor = System.Drawing.Color.Transparent
+        Me.Label29.Location = New System.Drawing.Point(261, 57)
+        Me.Label29.Name = "Label29"
+        Me.Label29.Size = New System.Drawing.Size(297, 23)
+        Me.Label29.TabIndex = 459
+        Me.Label29.Text = "Label29"
+        Me.Label29.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TxtMoneda6
+        '
+        Me.TxtMoneda6.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda6.Location = New System.Drawing.Point(590, 132)
+        Me.TxtMoneda6.Name = "TxtMoneda6"
+        Me.TxtMoneda6.ReadOnly = True
+        Me.TxtMoneda6.Size = New System.Drawing.Size(88, 20)
+        Me.TxtMoneda6.TabIndex = 13
+        Me.TxtMoneda6.Text = "TxtMoneda6"
+        Me.TxtMoneda6.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda6.TxtMonedaBase = "0"
+        Me.TxtMoneda6.TxtMonedaDecimales = Nothing
+        Me.TxtMoneda6.Visible = False
+        '
+        'TxtMoneda4
+        '
+        Me.TxtMoneda4.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda4.Location = New System.Drawing.Point(19, 368)
+        Me.TxtMoneda4.Name = "TxtMoneda4"
+        Me.TxtMoneda4.Size = New System.Drawing.Size(183, 20)
+        Me.TxtMoneda4.TabIndex = 12
+        Me.TxtMoneda4.Text = "TxtMoneda4"
+        Me.TxtMoneda4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda4.TxtMonedaBase = "0"
+        Me.TxtMoneda4.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda3
+        '
+        Me.TxtMoneda3.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda3.Location = New System.Drawing.Point(309, 224)
+        Me.TxtMoneda3.Name = "TxtMoneda3"
+        Me.TxtMoneda3.Size = New System.Drawing.Size(101, 20)
+        Me.TxtMoneda3.TabIndex = 11
+        Me.TxtMoneda3.Text = "TxtMoneda3"
+        Me.TxtMoneda3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda3.TxtMonedaBase = "0"
+        Me.TxtMoneda3.TxtMonedaDecimales = ""
+        '
+        'Label13
+        '
+        Me.Label13.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label13.BackColor = System.Drawing.Color.Transparent
+        Me.Label13.Location = New System.Drawing.Point(647, 197)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(88, 23)
+        Me.Label13.TabIndex = 443
+        Me.Label13.Text = "Cantidad"
+        Me.Label13.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label11
+        '
+        Me.Label11.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label11.BackColor = System.Drawing.Color.Transparent
+        Me.Label11.Location = New System.Drawing.Point(400, 198)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(80, 23)
+        Me.Label11.TabIndex = 441
+        Me.Label11.Text = "Utilizados"
+        Me.Label11.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label10
+        '
+        Me.Label10.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label10.BackColor = System.Drawing.Color.Transparent
+        Me.Label10.Location = New System.Drawing.Point(238, 198)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(71, 23)
+        Me.Label10.TabIndex = 440
+        Me.Label10.Text = "Descrip."
+        Me.Label10.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label8
+        '
+        Me.Label8.BackColor = System.Drawing.Color.Transparent
+        Me.Label8.Location = New System.Drawing.Point(152, 198)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(91, 23)
+        Me.Label8.TabIndex = 438
+        Me.Label8.Text = "Nº de Color"
+        Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TextBox9
+        '
+        Me.TextBox9.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox9.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox9.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox9.Location = New System.Drawing.Point(201, 224)
+        Me.TextBox9.MaxLength = 25
+        Me.TextBox9.Name = "TextBox9"
+        Me.TextBox9.Size = New System.Drawing.Size(108, 20)
+        Me.TextBox9.TabIndex = 10
+        '
+        'Volcar1
+        '
+        Me.Volcar1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Volcar1.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Volcar1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Volcar1.Image = CType(resources.GetObject("Volcar1.Image"), System.Drawing.Image)
+        Me.Volcar1.Location = New System.Drawing.Point(757, 268)
+        Me.Volcar1.Name = "Volcar1"
+        Me.Volcar1.Size = New System.Drawing.Size(34, 29)
+        Me.Volcar1.TabIndex = 414
+        Me.Volcar1.TabStop = False
+        '
+        'Borrar1
+        '
+        Me.Borrar1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Borrar1.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Borrar1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Borrar1.Image = CType(resources.GetObject("Borrar1.Image"), System.Drawing.Image)
+        Me.Borrar1.Location = New System.Drawing.Point(757, 296)
+        Me.Borrar1.Name = "Borrar1"
+        Me.Borrar1.Size = New System.Drawing.Size(34, 30)
+        Me.Borrar1.TabIndex = 416
+        Me.Borrar1.TabStop = False
+        '
+        'dgDetalle
+        '
+        Me.dgDetalle.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgDetalle.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.dgDetalle.CaptionBackColor = System.Drawing.Color.RoyalBlue
+        Me.dgDetalle.CaptionText = "Detalle"
+        Me.dgDetalle.DataMember = ""
+        Me.dgDetalle.FlatMode = True
+        Me.dgDetalle.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.dgDetalle.Location = New System.Drawing.Point(16, 272)
+        Me.dgDetalle.Name = "dgDetalle"
+        Me.dgDetalle.Size = New System.Drawing.Size(740, 274)
+        Me.dgDetalle.TabIndex = 15
+        '
+        'txtFocus
+        '
+        Me.txtFocus.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtFocus.Location = New System.Drawing.Point(16, 272)
+        Me.txtFocus.Name = "txtFocus"
+        Me.txtFocus.Size = New System.Drawing.Size(183, 20)
+        Me.txtFocus.TabIndex = 407
+        Me.txtFocus.Text = "txtFocus"
+        '
+        'Fecha1
+        '
+        Me.Fecha1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Fecha1.FechaDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.Fecha1.Location = New System.Drawing.Point(154, 6)
+        Me.Fecha1.MaxLength = 10
+        Me.Fecha1.Name = "Fecha1"
+        Me.Fecha1.Size = New System.Drawing.Size(104, 20)
+        Me.Fecha1.TabIndex = 6
+        Me.Fecha1.Text = "Fecha1"
+        '
+        'TxtMoneda15
+        '
+        Me.TxtMoneda15.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda15.Location = New System.Drawing.Point(16, 320)
+        Me.TxtMoneda15.Name = "TxtMoneda15"
+        Me.TxtMoneda15.Size = New System.Drawing.Size(183, 20)
+        Me.TxtMoneda15.TabIndex = 456
+        Me.TxtMoneda15.Text = "TxtMoneda15"
+        Me.TxtMoneda15.TxtMonedaBase = "0"
+        Me.TxtMoneda15.TxtMonedaDecimales = Nothing
+        '
+        'TextBox10
+        '
+        Me.TextBox10.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox10.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox10.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox10.Location = New System.Drawing.Point(16, 248)
+        Me.TextBox10.Name = "TextBox10"
+        Me.TextBox10.ReadOnly = True
+        Me.TextBox10.Size = New System.Drawing.Size(740, 20)
+        Me.TextBox10.TabIndex = 14
+        Me.TextBox10.Text = "TEXTBOX10"
+        '
+        'Label6
+        '
+        Me.Label6.BackColor = System.Drawing.Color.Transparent
+        Me.Label6.Location = New System.Drawing.Point(-30, 108)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(176, 23)
+        Me.Label6.TabIndex = 495
+        Me.Label6.Text = "Modelo"
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label7
+        '
+        Me.Label7.BackColor = System.Drawing.Color.Transparent
+        Me.Label7.Location = New System.Drawing.Point(263, 107)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(448, 23)
+        Me.Label7.TabIndex = 496
+        Me.Label7.Text = "Label7"
+        Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Label7.Visible = False
+        '
+        'Label9
+        '
+        Me.Label9.BackColor = System.Drawing.Color.Transparent
+        Me.Label9.Location = New System.Drawing.Point(19, 133)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(130, 30)
+        Me.Label9.TabIndex = 498
+        Me.Label9.Text = "Cantidad de Prendas " & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Solicitadas"
+        Me.Label9.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
+        'Label12
+        '
+        Me.Label12.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label12.BackColor = System.Drawing.Color.White
+        Me.Label12.Location = New System.Drawing.Point(386, 3)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(328, 23)
+        Me.Label12.TabIndex = 594
+        Me.Label12.Text = "Usuario"
+        Me.Label12.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'WinPopup1
+        '
+        Me.WinPopup1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.WinPopup1.BackColor = System.Drawing.SystemColors.ActiveCaption
+        Me.WinPopup1.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.WinPopup1.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.WinPopup1.Location = New System.Drawing.Point(530, 472)
+        Me.WinPopup1.Name = "WinPopup1"
+        Me.WinPopup1.Size = New System.Drawing.Size(230, 100)
+        Me.WinPopup1.TabIndex = 499
+        Me.WinPopup1.Visible = False
+        Me.WinPopup1.WinPopupAutoHide = False
+        Me.WinPopup1.WinPopupAutoShow = False
+        Me.WinPopup1.WinPopupGosth = False
+        Me.WinPopup1.WinPopupGosthSpeed = 25
+        '
+        'TextBox7
+        '
+        Me.TextBox7.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox7.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox7.Location = New System.Drawing.Point(153, 57)
+        Me.TextBox7.MaxLength = 5
+        Me.TextBox7.Name = "TextBox7"
+        Me.TextBox7.Size = New System.Drawing.Size(104, 20)
+        Me.TextBox7.TabIndex = 7
+        Me.TextBox7.Text = "TEXTBOX7"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(110, 86)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(36, 13)
+        Me.Label1.TabIndex = 597
+        Me.Label1.Text = "Tejido"
+        '
+        'TextBox2
+        '
+        Me.TextBox2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox2.Location = New System.Drawing.Point(153, 84)
+        Me.TextBox2.Name = "TextBox2"
+        Me.TextBox2.Size = New System.Drawing.Size(103, 20)
+        Me.TextBox2.TabIndex = 598
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(265, 85)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(39, 13)
+        Me.Label2.TabIndex = 599
+        Me.Label2.Text = "Label2"
+        '
+        'Label82
+        '
+        Me.Label82.BackColor = System.Drawing.Color.Transparent
+        Me.Label82.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label82.Location = New System.Drawing.Point(-20, 163)
+        Me.Label82.Name = "Label82"
+        Me.Label82.Size = New System.Drawing.Size(160, 20)
+        Me.Label82.TabIndex = 601
+        Me.Label82.Text = "Observaciones"
+        Me.Label82.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox1
+        '
+        Me.TextBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox1.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox1.Location = New System.Drawing.Point(153, 31)
+        Me.TextBox1.MaxLength = 7
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(105, 20)
+        Me.TextBox1.TabIndex = 602
+        Me.TextBox1.Text = "TEXTBOX1"
+        '
+        'Label3
+        '
+        Me.Label3.BackColor = System.Drawing.Color.Transparent
+        Me.Label3.Location = New System.Drawing.Point(104, 28)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(41, 23)
+        Me.Label3.TabIndex = 603
+        Me.Label3.Text = "O.F"
+        Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label5
+        '
+        Me.Label5.BackColor = System.Drawing.Color.Transparent
+        Me.Label5.Location = New System.Drawing.Point(27, 201)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(112, 23)
+        Me.Label5.TabIndex = 604
+        Me.Label5.Text = "Muestra de Tejidos"
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label14
+        '
+        Me.Label14.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label14.BackColor = System.Drawing.Color.Transparent
+        Me.Label14.Location = New System.Drawing.Point(346, 198)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(59, 23)
+        Me.Label14.TabIndex = 606
+        Me.Label14.Text = "Actual"
+        Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtMoneda7
+        '
+        Me.TxtMoneda7.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda7.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda7.Location = New System.Drawing.Point(480, 224)
+        Me.TxtMoneda7.Name = "TxtMoneda7"
+        Me.TxtMoneda7.ReadOnly = True
+        Me.TxtMoneda7.Size = New System.Drawing.Size(70, 20)
+        Me.TxtMoneda7.TabIndex = 607
+        Me.TxtMoneda7.Text = "TxtMoneda7"
+        Me.TxtMoneda7.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda7.TxtMonedaBase = "0"
+        Me.TxtMoneda7.TxtMonedaDecimales = Nothing
+        '
+        'Label15
+        '
+        Me.Label15.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label15.BackColor = System.Drawing.Color.Transparent
+        Me.Label15.Location = New System.Drawing.Point(488, 198)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(61, 23)
+        Me.Label15.TabIndex = 608
+        Me.Label15.Text = "Actual.U"
+        Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label16
+        '
+        Me.Label16.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label16.BackColor = System.Drawing.Color.Transparent
+        Me.Label16.Location = New System.Drawing.Point(550, 198)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(38, 23)
+        Me.Label16.TabIndex = 610
+        Me.Label16.Text = "Talle"
+        Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox3
+        '
+        Me.TextBox3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox3.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox3.Location = New System.Drawing.Point(152, 110)
+        Me.TextBox3.MaxLength = 50
+        Me.TextBox3.Name = "TextBox3"
+        Me.TextBox3.Size = New System.Drawing.Size(104, 20)
+        Me.TextBox3.TabIndex = 612
+        Me.TextBox3.Text = "TEXTBOX3"
+        '
+        'TxtMoneda1
+        '
+        Me.TxtMoneda1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda1.Location = New System.Drawing.Point(152, 137)
+        Me.TxtMoneda1.Name = "TxtMoneda1"
+        Me.TxtMoneda1.Size = New System.Drawing.Size(101, 20)
+        Me.TxtMoneda1.TabIndex = 613
+        Me.TxtMoneda1.Text = "TxtMoneda1"
+        Me.TxtMoneda1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda1.TxtMonedaBase = "0"
+        Me.TxtMoneda1.TxtMonedaDecimales = ""
+        '
+        'TextBox4
+        '
+        Me.TextBox4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox4.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox4.Location = New System.Drawing.Point(151, 163)
+        Me.TextBox4.MaxLength = 50
+        Me.TextBox4.Name = "TextBox4"
+        Me.TextBox4.Size = New System.Drawing.Size(425, 20)
+        Me.TextBox4.TabIndex = 614
+        Me.TextBox4.Text = "TEXTBOX4"
+        '
+        'TextBox5
+        '
+        Me.TextBox5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox5.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox5.Location = New System.Drawing.Point(145, 224)
+        Me.TextBox5.MaxLength = 50
+        Me.TextBox5.Name = "TextBox5"
+        Me.TextBox5.Size = New System.Drawing.Size(57, 20)
+        Me.TextBox5.TabIndex = 615
+        Me.TextBox5.Text = "TEXTBOX5"
+        '
+        'TextBox8
+        '
+        Me.TextBox8.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox8.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox8.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox8.Location = New System.Drawing.Point(551, 224)
+        Me.TextBox8.MaxLength = 50
+        Me.TextBox8.Name = "TextBox8"
+        Me.TextBox8.Size = New System.Drawing.Size(43, 20)
+        Me.TextBox8.TabIndex = 616
+        Me.TextBox8.Text = "TEXTBOX8"
+        '
+        'TxtMoneda5
+        '
+        Me.TxtMoneda5.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TxtMoneda5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda5.Location = New System.Drawing.Point(650, 224)
+        Me.TxtMoneda5.Name = "TxtMoneda5"
+        Me.TxtMoneda5.Size = New System.Drawing.Size(91, 20)
+        Me.TxtMoneda5.TabIndex = 617
+        Me.TxtMoneda5.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.TxtMoneda5.TxtMonedaBase = "0"
+        Me.TxtMoneda5.TxtMonedaDecimales = ""
+        '
+        'TextBox11
+        '
+        Me.TextBox11.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TextBox11.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox11.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox11.Location = New System.Drawing.Point(594, 224)
+        Me.TextBox11.MaxLength = 50
+        Me.TextBox11.Name = "TextBox11"
+        Me.TextBox11.Size = New System.Drawing.Size(57, 20)
+        Me.TextBox11.TabIndex = 619
+        '
+        'Label17
+        '
+        Me.Label17.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label17.BackColor = System.Drawing.Color.Transparent
+        Me.Label17.Location = New System.Drawing.Point(593, 198)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(58, 23)
+        Me.Label17.TabIndex = 620
+        Me.Label17.Text = "Descrip."
+        Me.Label17.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Ordenfabricacion
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Inherit
+        Me.ClientSize = New System.Drawing.Size(797, 576)
+        Me.Controls.Add(Me.WinPopup1)
+        Me.Controls.Add(Me.Label17)
+        Me.Controls.Add(Me.TextBox11)
+        Me.Controls.Add(Me.TxtMoneda5)
+        Me.Controls.Add(Me.TextBox8)
+        Me.Controls.Add(Me.TextBox5)
+        Me.Controls.Add(Me.TextBox4)
+        Me.Controls.Add(Me.TxtMoneda1)
+        Me.Controls.Add(Me.TextBox3)
+        Me.Controls.Add(Me.Label16)
+        Me.Controls.Add(Me.TxtMoneda7)
+        Me.Controls.Add(Me.Label15)
+        Me.Controls.Add(Me.Label14)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.TextBox1)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Label82)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.TextBox2)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.Label12)
+        Me.Controls.Add(Me.dgDetalle)
+        Me.Controls.Add(Me.Label9)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.Panel2)
+        Me.Controls.Add(Me.TextBox9)
+        Me.Controls.Add(Me.Fecha1)
+        Me.Controls.Add(Me.TxtMoneda4)
+        Me.Controls.Add(Me.TextBox10)
+        Me.Controls.Add(Me.TextBox7)
+        Me.Controls.Add(Me.TxtMoneda6)
+        Me.Controls.Add(Me.TxtMoneda3)
+        Me.Controls.Add(Me.TxtMoneda12)
+        Me.Controls.Add(Me.TextBox6)
+        Me.Controls.Add(Me.TxtMoneda19)
+        Me.Controls.Add(Me.TxtMoneda18)
+        Me.Controls.Add(Me.TxtMoneda15)
+        Me.Controls.Add(Me.txtFocus)
+        Me.Controls.Add(Me.TxtMoneda2)
+        Me.Controls.Add(Me.TopLeftColor)
+        Me.Controls.Add(Me.BottomRightColor)
+        Me.Controls.Add(Me.Borrar1)
+        Me.Controls.Add(Me.Label10)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label29)
+        Me.Controls.Add(Me.Label28)
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.Label13)
+        Me.Controls.Add(Me.Volcar1)
+        Me.Controls.Add(Me.Volcar2)
+        Me.Controls.Add(Me.Borrar2)
+        Me.Controls.Add(Me.Label11)
+        Me.Controls.Add(Me.Label18)
+        Me.Controls.Add(Me.Label7)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
+        Me.Name = "Ordenfabricacion"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Orden de fabricación"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        CType(Me.Volcar2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Borrar2, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Panel2.ResumeLayout(False)
+        CType(Me.Volcar1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Borrar1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.dgDetalle, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,10 @@
+Namespace Stock
+Partial Public Class PedidoTransferencia
+    Inherits System.Windows.Forms.Form
+
+#Region " Código generado por el Diseñador de Windows Forms "
+
+#End Region
+
+End Class
+End Namespace

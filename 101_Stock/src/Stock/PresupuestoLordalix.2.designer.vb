@@ -1,0 +1,45 @@
+Namespace Stock
+Partial Class PresupuestoLordalix
+    Inherits MetroFramework.Forms.MetroForm
+
+    Friend WithEvents TxtMoneda12 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda15 As TxtMoneda.TxtMoneda
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents cmdEliminar As MetroFormCustomControls.CustomButton
+    Friend WithEvents cmdNuevo As MetroFormCustomControls.CustomButton
+    Friend WithEvents cmdPrimero As MetroFormCustomControls.CustomButton
+    Friend WithEvents cmdBuscar As MetroFormCustomControls.CustomButton
+    Friend WithEvents cmdCancelar As MetroFormCustomControls.CustomButton
+    Friend WithEvents cmdGrabar As MetroFormCustomControls.CustomButton
+    Friend WithEvents cmdUltimo As MetroFormCustomControls.CustomButton
+    Friend WithEvents cmdSiguiente As MetroFormCustomControls.CustomButton
+    Friend WithEvents cmdAnterior As MetroFormCustomControls.CustomButton
+    Friend WithEvents Label28 As MetroFormCustomControls.CustomControl1
+    Friend WithEvents TextBox7 As TextBox
+    Friend WithEvents Label29 As MetroFormCustomControls.CustomControl1
+    Friend WithEvents Label18 As MetroFormCustomControls.CustomControl1
+    Friend WithEvents Label17 As MetroFormCustomControls.CustomControl1
+    Friend WithEvents Label16 As MetroFormCustomControls.CustomControl1
+    Friend WithEvents Label15 As MetroFormCustomControls.CustomControl1
+    Friend WithEvents Label1 As MetroFormCustomControls.CustomControl1
+    Friend WithEvents Label30 As MetroFormCustomControls.CustomControl1
+    Friend WithEvents TxtMoneda17 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda18 As TxtMoneda.TxtMoneda
+    Friend WithEvents TextBox11 As TextBox
+    Friend WithEvents TxtMoneda19 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda20 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda21 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda22 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda23 As TxtMoneda.TxtMoneda
+    Friend WithEvents TextBox12 As TextBox
+    Friend WithEvents TxtMoneda24 As TxtMoneda.TxtMoneda
+    Friend WithEvents TextBox17 As TextBox
+    Friend WithEvents Label31 As MetroFormCustomControls.CustomControl1
+    Friend WithEvents Label32 As MetroFormCustomControls.CustomControl1
+    Friend WithEvents RadioButton1 As RadioButton
+    Friend WithEvents RadioButton2 As RadioButton
+    Friend WithEvents CheckBox1 As CheckBox
+    Friend WithEvents Label34 As MetroFormCustomControls.CustomControl1
+    Friend WithEvents TextBox18 As TextBox
+End Class
+End Namespace

@@ -1,0 +1,548 @@
+Option Compare Text
+
+Imports System.Data.OleDb
+Imports System.Data.SqlClient
+Imports BD.BD
+
+Namespace stock
+Partial Public Class PresupuestoVentaDolarNeto
+    Inherits System.Windows.Forms.Form
+
+#Region "FUNCIONES GENERALES"
+
+    ''' <summary>
+    ''' Walks only the direct children of elControl, not nested ones, which is why the Load handler
+    ''' calls it again for each GroupBox whose contents need styling.
+    ''' </summary>
+    Private Sub AsignarEventos(ByVal elControl As Control)
+        Dim Funciones As New Funcion.Funcion
+        ' Every font size is the configured base plus a quarter point, so a base of 8 gives 8.25.
+        Dim TextoTamano1 As Single = TAMANO1 + 0.25
+        Dim TextoTamano2 As Single = TAMANO2 + 0.25
+        Dim TextoTamano3 As Single = TAMANO3 + 0.25
+        Dim TextoTamano4 As Single = TAMANO4 + 0.25
+        Dim ElControl2 As Control
+        ' Every direct child gets the Escape handler, so calling this twice on the same container
+        ' attaches Salir twice.
+        For Each ElControl2 In elControl.Controls
+            AddHandler ElControl2.KeyPress, AddressOf Salir
+            ' Matching is on the runtime type name, not on inheritance, so a subclass with another
+            ' name gets no styling. Option Compare Text makes these comparisons case-insensitive.
+            If ElControl2.GetType.Name = "TextBox" Or _
+               ElControl2.GetType.Name = "RadioButton" Or _
+               ElControl2.GetType.Name = "TxtConta" Or _
+               ElControl2.GetType.Name = "ComboBox" Or _
+               ElControl2.GetType.Name = "TxtMoneda" Or _
+               ElControl2.GetType.Name = "DataGrid" Or _
+               ElControl2.GetType.Name = "GroupBox" Then
+                ' Setting a GroupBox's font also changes the children that do not set their own
+                ' font.
+                ElControl2.Font = New System.Drawing.Font("Microsoft Sans Serif", TextoTamano1, _
+                                    System.Drawing.FontStyle.Regular, _
+                                    System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+                ElControl2.ForeColor = System.Drawing.Color.FromArgb(Funciones.ColorRed(CONCOLOR1), Funciones.ColorGreen(CONCOLOR1), Funciones.ColorBlue(CONCOLOR1))
+            End If
+            If ElControl2.GetType.Name = "Label" Or _
+              ElControl2.GetType.Name = "Panel" Then
+                ElControl2.Font = New System.Drawing.Font("Microsoft Sans Serif", TextoTamano2, _
+                                    System.Drawing.FontStyle.Regular, _
+                                    System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+                ElControl2.ForeColor = System.Drawing.Color.FromArgb(Funciones.ColorRed(CONCOLOR2), Funciones.ColorGreen(CONCOLOR2), Funciones.ColorBlue(CONCOLOR2))
+            End If
+            If ElControl2.GetType.Name = "CheckBox" Or _
+                          ElControl2.GetType.Name = "FlatCheckBox" Then
+                ElControl2.Font = New System.Drawing.Font("Microsoft Sans Serif", TextoTamano1, _
+                                    System.Drawing.FontStyle.Regular, _
+                                    System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+                ElControl2.ForeColor = System.Drawing.Color.FromArgb(Funciones.ColorRed(CONCOLOR4), Funciones.ColorGreen(CONCOLOR4), Funciones.ColorBlue(CONCOLOR4))
+
+
+            End If
+            If ElControl2.GetType.Name = "Button" Then
+                ElControl2.Font = New System.Drawing.Font("Microsoft Sans Serif", TextoTamano3, _
+                                   System.Drawing.FontStyle.Regular, _
+                                   System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+                ElControl2.ForeColor = System.Drawing.Color.FromArgb(Funciones.ColorRed(CONCOLOR3), Funciones.ColorGreen(CONCOLOR3), Funciones.ColorBlue(CONCOLOR3))
+
+            End If
+        Next
+    End Sub
+
+    Private Sub Salir(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
+        ' Character code 27 is Escape; pressing it in any hooked control closes the whole form.
+        If KeyAscii = 27 Then
+            Me.Close()
+        End If
+    End Sub
+
+    Public Sub Mensaje(ByVal mensaje_desplegar As String)
+        ' The string "0" means there is no message, so no popup is shown.
+        If mensaje_desplegar <> "0" Then
+            WinPopup1.WinPopupTitulo = "ElriVo"
+            WinPopup1.WinPopupMensaje = mensaje_desplegar
+            WinPopup1.WinPopupAutoHide = True
+            WinPopup1.WinPopupGosthSpeed = 25
+            WinPopup1.WinPopupAutoShow = True
+            WinPopup1.WinPopupGosth = True
+        End If
+    End Sub
+
+    Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Repaints with the new gradient before the colour names are stored. Color.Name gives the
+        ' known-colour name, or a hex ARGB string for colours without one.
+        Refresh()
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
+    End Sub
+
+    ''' <summary>
+    ''' Paints a diagonal gradient instead of calling the base, so the plain background colour is
+    ''' never drawn.
+    ''' </summary>
+    Protected Overrides Sub OnPaintBackground(ByVal e As System.Windows.Forms.PaintEventArgs)
+        Dim b As System.Drawing.Brush
+        Try
+            ' LinearGradientBrush throws when the client rectangle has zero width or height, for
+            ' example when minimised. The empty Catch leaves the background unpainted in that
+            ' case.
+            b = New System.Drawing.Drawing2D.LinearGradientBrush( _
+                 Me.ClientRectangle, Me.TopLeftColor.Color, _
+                 Me.BottomRightColor.Color, _
+                 System.Drawing.Drawing2D.LinearGradientMode.ForwardDiagonal)
+            e.Graphics.FillRectangle(b, ClientRectangle)
+        Catch
+        Finally
+            ' The brush is disposed only if its constructor succeeded.
+            If Not b Is Nothing Then
+                b.Dispose()
+            End If
+        End Try
+    End Sub
+    Public Sub limpiar()
+        Me.TextBox1.Text = ""
+        Me.TextBox2.Text = ""
+        ' A Tag of "0" marks that no code is selected; traer_comprobante stores the voucher type
+        ' code in TextBox3.Tag the same way.
+        Me.TextBox2.Tag = "0"
+        Me.TextBox3.Text = ""
+        Me.TextBox3.Tag = "0"
+        Me.TextBox4.Text = ""
+        Me.TextBox5.Text = ""
+        Me.TextBox6.Text = ""
+        Me.TextBox7.Text = ""
+
+        Me.TextBox9.Text = ""
+        Me.TextBox10.Text = ""
+        Me.TextBox11.Text = "1"
+        Me.TextBox12.Text = ""
+        Me.TextBox13.Text = "0"
+        Me.TextBox17.Text = ""
+        Me.TextBox19.Text = ""
+
+        ' Unbinds the grid before emptying the rows. Rows.Clear keeps the column schema built by
+        ' MakeTable.
+        Me.dgDetalle.TableStyles.Clear()
+        Me.dgDetalle.DataSource = Nothing
+        detPresupuestoVentas.Rows.Clear()
+        detCobranza.Rows.Clear()
+        Me.TextBox8.Text = 0
+        Me.TxtMoneda1.Text = ""
+        Me.TxtMoneda2.Text = ""
+        Me.TxtMoneda3.Text = ""
+        Me.TxtMoneda4.Text = ""
+        Me.TxtMoneda5.Text = ""
+        Me.TxtMoneda6.Text = ""
+        Me.TxtMoneda7.Text = ""
+        Me.TxtMoneda8.Text = ""
+        Me.TxtMoneda9.Text = ""
+        Me.TxtMoneda10.Text = ""
+        Me.TxtMoneda11.Text = ""
+        Me.TxtMoneda12.Text = ""
+        Me.TxtMoneda15.Text = ""
+        Me.TxtMoneda17.Text = "0"
+        TxtMoneda17.TextoSQL(Me.TxtMoneda17.Text)
+        Me.TxtMoneda18.Text = ""
+        Me.TxtMoneda19.Text = "0"
+        TxtMoneda19.TextoSQL(Me.TxtMoneda19.Text)
+        Me.TxtMoneda20.Text = "0"
+        TxtMoneda20.TextoSQL(Me.TxtMoneda20.Text)
+        Me.TxtMoneda21.Text = "0"
+        TxtMoneda21.TextoSQL(Me.TxtMoneda21.Text)
+        Me.TxtMoneda22.Text = "0"
+        TxtMoneda22.TextoSQL(Me.TxtMoneda22.Text)
+        Me.TxtMoneda23.Text = "0"
+        TxtMoneda23.TextoSQL(Me.TxtMoneda23.Text)
+        Me.TxtMoneda26.Text = ""
+        Me.Label19.Text = ""
+        Me.Label20.Text = ""
+        Me.Label21.Text = ""
+        Me.Label29.Text = ""
+        Me.Label31.Text = ""
+        rbCotizacion1Venta.Checked = True
+        rbCotizacion2Venta.Checked = True
+        Me.cmdGrabar.Text = ""
+        Me.GroupBox2.Enabled = True
+        Me.GroupBox7.Enabled = True
+        CargarFormaPago = 3
+        ' Resets to the "Incluido" option; the "Desglosado" option is unchecked.
+        RadioButton4.Checked = False
+        RadioButton3.Checked = True
+        Chk_Anticipo.Checked = False
+        Label22.Visible = False
+        Label23.Text = ""
+        cb_remision.Checked = False
+        TextBox6.ReadOnly = True
+
+
+    End Sub
+    Public Sub LimpiarDatabindsMoneda()
+        ' Bindings must be cleared before rebinding, because adding a second binding to the same
+        ' property throws.
+        Me.TxtMoneda1.DataBindings.Clear()
+        Me.TxtMoneda2.DataBindings.Clear()
+        Me.TxtMoneda3.DataBindings.Clear()
+        Me.TxtMoneda4.DataBindings.Clear()
+        Me.TxtMoneda5.DataBindings.Clear()
+        Me.TxtMoneda6.DataBindings.Clear()
+        Me.TxtMoneda7.DataBindings.Clear()
+        Me.TxtMoneda8.DataBindings.Clear()
+        Me.TxtMoneda9.DataBindings.Clear()
+        Me.TxtMoneda10.DataBindings.Clear()
+        Me.TxtMoneda11.DataBindings.Clear()
+        Me.TxtMoneda12.DataBindings.Clear()
+        Me.TxtMoneda15.DataBindings.Clear()
+        Me.TxtMoneda17.DataBindings.Clear()
+        Me.TxtMoneda18.DataBindings.Clear()
+        Me.TxtMoneda19.DataBindings.Clear()
+        Me.TxtMoneda20.DataBindings.Clear()
+        Me.TxtMoneda21.DataBindings.Clear()
+        Me.TxtMoneda22.DataBindings.Clear()
+        Me.TxtMoneda23.DataBindings.Clear()
+        Me.TxtMoneda26.DataBindings.Clear()
+
+    End Sub
+    Public Sub LimpiarDatabinds()
+        ' Also covers TextBox14 to TextBox16, whose text limpiar does not reset.
+        Me.TextBox1.DataBindings.Clear()
+        Me.TextBox2.DataBindings.Clear()
+        Me.TextBox3.DataBindings.Clear()
+        Me.TextBox4.DataBindings.Clear()
+        Me.TextBox5.DataBindings.Clear()
+        Me.TextBox6.DataBindings.Clear()
+        Me.TextBox7.DataBindings.Clear()
+        Me.TextBox8.DataBindings.Clear()
+        Me.TextBox9.DataBindings.Clear()
+        Me.TextBox10.DataBindings.Clear()
+        Me.TextBox11.DataBindings.Clear()
+        Me.TextBox12.DataBindings.Clear()
+        Me.TextBox13.DataBindings.Clear()
+        Me.TextBox14.DataBindings.Clear()
+        Me.TextBox15.DataBindings.Clear()
+        Me.TextBox16.DataBindings.Clear()
+        Me.TextBox17.DataBindings.Clear()
+        Me.Label19.DataBindings.Clear()
+        Me.Label20.DataBindings.Clear()
+        Me.Label21.DataBindings.Clear()
+        Me.Label29.DataBindings.Clear()
+        Me.Label31.DataBindings.Clear()
+        Me.TextBox19.DataBindings.Clear()
+        Label23.DataBindings.Clear()
+        cb_remision.DataBindings.Clear()
+        Chk_Anticipo.DataBindings.Clear()
+    End Sub
+    Private Sub limpiarDetalle()
+        ' Each pair overlaps, and the "1" control of each pair is brought on top for a fresh line
+        ' entry.
+        Nuevo1.BringToFront()
+        Nuevo2.SendToBack()
+        Copiar1.BringToFront()
+        Copiar2.SendToBack()
+        Zoom1.BringToFront()
+        Zoom2.SendToBack()
+        Volcar1.BringToFront()
+        Volcar2.SendToBack()
+        Me.TextBox9.Text = ""
+        Me.TextBox9.Tag = 0
+        Me.TextBox10.Text = ""
+        Me.TxtMoneda3.Text = ""
+        Me.TxtMoneda4.Text = ""
+        Me.TxtMoneda5.Text = ""
+        Me.TxtMoneda6.Text = ""
+        ' Together with the cleared fields above, this returns line entry to its initial state.
+        EstadoDetalle = 0
+    End Sub
+    Private Sub Texto()
+        Me.Label1.Text = "Cliente"
+        Me.Label2.Text = "Tipo de Comprobante"
+        Me.Label3.Text = "Número"
+        Me.Label4.Text = "Fecha"
+        Me.Label5.Text = "Moneda"
+        Me.Label6.Text = "Cotizacion 1"
+        Me.Label7.Text = "Cotizacion 2"
+        Me.Label8.Text = "Código"
+        Me.Label9.Text = "Descripción"
+        Me.Label10.Text = "Cantidad"
+        Me.Label11.Text = "Precio"
+        Me.Label12.Text = "Exenta"
+        Me.Label13.Text = "Gravada"
+        Me.Label14.Text = "SubTotal"
+        Me.Label15.Text = "Total"
+        Me.Label16.Text = "Descuento"
+        Me.Label17.Text = "Iva"
+        Me.Label18.Text = "Total Factura"
+        Me.Label28.Text = "Vendedor"
+        Me.Label30.Text = "% Descuento"
+        Me.Label32.Text = "Sucursal"
+        Me.RadioButton1.Text = "Contado"
+        Me.RadioButton2.Text = "Crédito"
+        Me.RadioButton3.Text = "Incluido"
+        Me.RadioButton4.Text = "Desglosado"
+        ' These amount fields show quantity-style decimals.
+        Me.TxtMoneda3.TxtMonedaDecimales = CANDECIMALESCANTIDAD
+        Me.TxtMoneda19.TxtMonedaDecimales = CANDECIMALESCANTIDAD
+        Me.TxtMoneda20.TxtMonedaDecimales = CANDECIMALESCANTIDAD
+        Me.TxtMoneda21.TxtMonedaDecimales = CANDECIMALESCANTIDAD
+        Me.TxtMoneda22.TxtMonedaDecimales = CANDECIMALESCANTIDAD
+        Me.TxtMoneda23.TxtMonedaDecimales = CANDECIMALESCANTIDAD
+        Me.TxtMoneda17.TxtMonedaDecimales = CANDECIMALESCANTIDAD
+        Me.TxtMoneda26.TxtMonedaDecimales = CANDECIMALESCANTIDAD
+        ' Hidden fields keep their text and bindings and still carry values for the rest of the
+        ' form.
+        Me.TextBox1.Visible = False
+        Me.TextBox8.Visible = False
+        Me.TextBox11.Visible = False
+        Me.TextBox12.Visible = False
+        Me.TextBox13.Visible = False
+        Me.TextBox14.Visible = False
+        Me.TextBox15.Visible = False
+        Me.TextBox16.Visible = False
+        Me.TextBox19.Visible = False
+        Me.TxtMoneda15.Visible = False
+        Me.TxtMoneda18.Visible = False
+        Me.TxtMoneda19.Visible = False
+        Me.TxtMoneda20.Visible = False
+        Me.TxtMoneda21.Visible = False
+        Me.TxtMoneda22.Visible = False
+        Me.TxtMoneda23.Visible = False
+        Me.TxtMoneda24.Visible = False
+        Me.TxtMonedaTemp.Visible = False
+        Me.TxtMonedaTemp2.Visible = False
+        Me.TxtMonedaTemp3.Visible = False
+
+        Me.Label22.Font = New System.Drawing.Font("Microsoft Sans Serif", 14, FontStyle.Bold)
+        Me.Label22.ForeColor = Color.Red
+        Me.Label23.Font = New System.Drawing.Font("Microsoft Sans Serif", 14, FontStyle.Bold)
+        Me.Label23.ForeColor = Color.Red
+
+    End Sub
+    Private Function funFecha() As String
+        Dim fecha As String
+        ' The parts are joined with a literal "/" because "/" inside a Format pattern is the
+        ' culture's date separator. This way the result is always dd/MM/yyyy.
+        fecha = Format(Now, "dd")
+        fecha = fecha & "/" & Format(Now, "MM")
+        fecha = fecha & "/" & Format(Now, "yyyy")
+        Return fecha
+    End Function
+    ''' <summary>
+    ''' Browse mode: this is the exact inverse of DeshabilitarBotones, so a control added to one
+    ''' must be added to the other.
+    ''' </summary>
+    Public Sub HabilitarBotones()
+        Me.cmdNuevo.Enabled = True
+        Me.cmdModificar.Enabled = True
+        Me.cmdGrabar.Enabled = False
+        Me.cmdCancelar.Enabled = False
+        Me.cmdEliminar.Enabled = True
+        Me.cmdBuscar.Enabled = True
+        Me.cmdPrimero.Enabled = True
+        Me.cmdAnterior.Enabled = True
+        Me.cmdSiguiente.Enabled = True
+        Me.cmdUltimo.Enabled = True
+        Nuevo1.Visible = False
+        Nuevo2.Visible = False
+        Volcar1.Visible = False
+        Volcar2.Visible = False
+        Zoom1.Visible = False
+        Zoom2.Visible = False
+        Copiar1.Visible = False
+        Copiar2.Visible = False
+        Borrar1.Visible = False
+        Borrar2.Visible = False
+        btnPresupuestoPerdido.Visible = True
+
+    End Sub
+    ''' <summary>
+    ''' Edit mode: only save and cancel are usable, and the line editing buttons are shown.
+    ''' </summary>
+    Public Sub DeshabilitarBotones()
+        Me.cmdNuevo.Enabled = False
+        Me.cmdModificar.Enabled = False
+        Me.cmdGrabar.Enabled = True
+        Me.cmdCancelar.Enabled = True
+        Me.cmdEliminar.Enabled = False
+        Me.cmdBuscar.Enabled = False
+        Me.cmdPrimero.Enabled = False
+        Me.cmdAnterior.Enabled = False
+        Me.cmdSiguiente.Enabled = False
+        Me.cmdUltimo.Enabled = False
+        Nuevo1.Visible = True
+        Nuevo2.Visible = True
+        Volcar1.Visible = True
+        Volcar2.Visible = True
+        Zoom1.Visible = True
+        Zoom2.Visible = True
+        Copiar1.Visible = True
+        Copiar2.Visible = True
+        Borrar1.Visible = True
+        Borrar2.Visible = True
+        btnPresupuestoPerdido.Visible = False
+    End Sub
+    Private Sub PresupuestoVenta_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        AsignarEventos(Me)
+        ' AsignarEventos does not recurse, so each group box is styled and hooked on its own.
+        AsignarEventos(GroupBox1)
+        AsignarEventos(GroupBox3)
+        AsignarEventos(GroupBox7)
+        HabilitarBotones()
+        Texto()
+        limpiar()
+        limpiarDetalle()
+        MoverLinea(Me, False)
+        CargarDatos = True
+        Configuraciones()
+        OrdenPrioridad()
+        ' Tag is compared late-bound: a Tag of Nothing compares as 0, so any Tag other than 1
+        ' selects retail pricing (2). The boutique branches set the same types but leave the
+        ' window title unchanged.
+        If Me.Tag = 1 And presupuestoboutique = False Then
+            tipoPrecio = 1
+            tipocliente = 1
+            Text = "Presupuesto Precio Mayorista-Neto"
+        ElseIf Me.Tag <> 1 And presupuestoboutique = False Then
+            tipoPrecio = 2
+            tipocliente = 2
+            Text = "Presupuesto Precio Detalle-Neto"
+        ElseIf Me.Tag = 1 And presupuestoboutique = True Then
+            tipoPrecio = 1
+            tipocliente = 1
+        ElseIf Me.Tag <> 1 And presupuestoboutique = True Then
+            tipoPrecio = 2
+            tipocliente = 2
+        End If
+        ' The line table must exist before Nuevo starts a quote.
+        MakeTable()
+        Me.cmdNuevo.Focus()
+        Nuevo()
+        TextBox2.ReadOnly = True
+    End Sub
+
+    Public Sub CargarComboboxSet()
+        cbx_motivoPPerdido.DataBindings.Clear()
+        ' The returned source must have "Nombre" and "Codigo" columns for the display and value
+        ' members below.
+        cbx_motivoPPerdido.DataSource = sentFuncion.GetMotivosPresupuestoPerdido(EmpCodigo)
+        cbx_motivoPPerdido.DisplayMember = "Nombre"
+        cbx_motivoPPerdido.ValueMember = "Codigo"
+    End Sub
+    Public Sub traer_comprobante()
+
+        Try
+
+            ' Takes the highest voucher type number among the quote-type vouchers set up for this
+            ' machine's IP, company and branch (TextBox17.Tag).
+            Dim Numero As String = sentFuncion.ExecuteScalar("SELECT MAX(TC.NUMTIPOCOMPRO) FROM DETPC D" & _
+                                    " INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = D.CODCOMPROBANTE" & _
+                                    " WHERE IP = '" & IpMaquina3 & "' AND D.CODEMPRESA = " & EmpCodigo & " AND TC.PRESUPUESTOS = 1 AND CODSUCURSAL = " & TextBox17.Tag)
+
+            Dim Codigo As String = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", Numero, EmpCodigo, True)
+            ' If Codigo is empty, Integer.Parse throws here before the check below runs, so that
+            ' case ends in the Catch message.
+            Dim descripcion As String = sentFuncion.ExecuteScalar("SELECT DESCOMPROBANTE FROM TIPOCOMPROBANTE WHERE CODCOMPROBANTE = " & Integer.Parse(Codigo))
+            Dim ultimo As String = sentFuncion.ExecuteScalar("SELECT ULTIMO FROM DETPC WHERE CODCOMPROBANTE = " & Codigo & " AND IP = '" & IpMaquina3 & "' AND CODSUCURSAL = " & TextBox17.Tag)
+            ' In VB a Nothing string compares equal to "", so lookups that returned Nothing also
+            ' land here.
+            If Numero = "" Or Codigo = "" Or descripcion = "" Or ultimo = "" Then
+                Mensaje("Este comprobante no tiene rango asignado en esta sucursal")
+                Me.TextBox4.Text = ""
+                Me.TextBox3.Tag = 0
+                Me.TextBox3.Text = ""
+                Exit Sub
+            End If
+            ' String plus number adds numerically: an ULTIMO of "41" gives 42, padded to "000042".
+            ' PadLeft never shortens a number longer than six digits, and a non-numeric ULTIMO
+            ' throws into the Catch.
+            Me.TextBox4.Text = ultimo + 1
+            Me.TextBox4.Text = Me.TextBox4.Text.Trim.PadLeft(6, "0")
+            ' Tag holds the numeric code; Text shows the voucher type number.
+            Me.TextBox3.Tag = Integer.Parse(Codigo)
+            Me.TextBox3.Text = Numero
+            Me.Label20.Text = descripcion
+            Me.TextBox3.Focus()
+        Catch ex As Exception
+            MsgBox("Error al traer el comprobante")
+        End Try
+    End Sub
+
+    Private Sub MakeTable()
+
+        ' Each call replaces the table, so rows are lost and anything bound to the old instance no
+        ' longer sees this one.
+        detPresupuestoVentas = New DataTable("detPresupuestoVentas")
+
+        ' Amounts are stored as strings; only Lin, CodProducto and CodMoneda are Long and
+        ' Eliminado is Short.
+        Dim Lin As New DataColumn("Lin", GetType(Long))
+        Dim Codigo As New DataColumn("Codigo", GetType(String))
+        Dim CodProducto As New DataColumn("CodProducto", GetType(Long))
+        Dim Descripcion As New DataColumn("Descripcion", GetType(String))
+        Dim Cantidad As New DataColumn("Cantidad", GetType(String))
+        Dim Exenta As New DataColumn("Exenta", GetType(String))
+        Dim Gravada As New DataColumn("Gravada", GetType(String))
+        ' The column is named "GravadaBruta", not after the variable. Name lookups must use the
+        ' column names, such as "Precioventabruto" and "Porcencomi".
+        Dim GravadaBruto As New DataColumn("GravadaBruta", GetType(String))
+        Dim Iva As New DataColumn("Iva", GetType(String))
+        Dim PorIva As New DataColumn("PorIva", GetType(String))
+        Dim PorDesc As New DataColumn("PorDesc", GetType(String))
+        Dim Descuento As New DataColumn("Descuento", GetType(String))
+        Dim Eliminado As New DataColumn("Eliminado", GetType(Short))
+        Dim UltimoCosto As New DataColumn("UltimoCosto", GetType(String))
+        Dim CodMoneda As New DataColumn("CodMoneda", GetType(Long))
+        Dim PrecioventaBruto As New DataColumn("Precioventabruto", GetType(String))
+        Dim PrecioventaNeto As New DataColumn("Precioventaneto", GetType(String))
+        Dim PrecioventaNetoiva As New DataColumn("Precioventanetoiva", GetType(String))
+        Dim Precioventalista As New DataColumn("Precioventalista", GetType(String))
+        Dim costopromedio As New DataColumn("Costopromedio", GetType(String))
+        Dim PorceComi As New DataColumn("Porcencomi", GetType(String))
+        ' Column order comes from these Add calls, not from the declarations above, so any code
+        ' reading columns by index depends on this order.
+        detPresupuestoVentas.Columns.Add(Lin)
+        detPresupuestoVentas.Columns.Add(Codigo)
+        detPresupuestoVentas.Columns.Add(Descripcion)
+        detPresupuestoVentas.Columns.Add(Cantidad)
+        detPresupuestoVentas.Columns.Add(PrecioventaBruto)
+        detPresupuestoVentas.Columns.Add(PrecioventaNeto)
+        detPresupuestoVentas.Columns.Add(PrecioventaNetoiva)
+        detPresupuestoVentas.Columns.Add(Precioventalista)
+        detPresupuestoVentas.Columns.Add(Exenta)
+        detPresupuestoVentas.Columns.Add(Gravada)
+        detPresupuestoVentas.Columns.Add(GravadaBruto)
+        detPresupuestoVentas.Columns.Add(Eliminado)
+        detPresupuestoVentas.Columns.Add(CodProducto)
+        detPresupuestoVentas.Columns.Add(Iva)
+        detPresupuestoVentas.Columns.Add(PorIva)
+        detPresupuestoVentas.Columns.Add(PorDesc)
+        detPresupuestoVentas.Columns.Add(costopromedio)
+        detPresupuestoVentas.Columns.Add(UltimoCosto)
+        detPresupuestoVentas.Columns.Add(Descuento)
+        detPresupuestoVentas.Columns.Add(CodMoneda)
+        detPresupuestoVentas.Columns.Add(PorceComi)
+
+    End Sub
+
+#End Region
+
+End Class
+End Namespace

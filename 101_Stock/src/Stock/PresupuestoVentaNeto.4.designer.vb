@@ -1,0 +1,6 @@
+Namespace stock
+Partial Class PresupuestoVentaNeto
+    Inherits Form
+
+End Class
+End Namespace

@@ -1,0 +1,594 @@
+Namespace stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class ProcesoActualizacionDeClientesInactivos
+    Inherits System.Windows.Forms.Form
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents BottomRightColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents Tool As System.Windows.Forms.ToolTip
+    Friend WithEvents TopLeftColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents WinPopup1 As WinPopup.WinPopup
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox10 As System.Windows.Forms.TextBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cmdProceso As System.Windows.Forms.Button
+    Friend WithEvents cmdSalir As System.Windows.Forms.Button
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda1 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda3 As TxtMoneda.TxtMoneda
+    Friend WithEvents CheckBox3 As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdLimpiar As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox1 As vbWindowsUI.FlatComboBox
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox5 As vbWindowsUI.FlatComboBox
+    Friend WithEvents TextBox15 As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+
+    'El Diseñador de Windows Forms requiere el siguiente método
+    'Puede modificarse utilizando el Diseñador de Windows Forms. 
+    'No lo modifique con el editor de código.
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Me.BottomRightColor = New LaMarvin.Windows.Forms.ColorPicker
+        Me.Tool = New System.Windows.Forms.ToolTip(Me.components)
+        Me.TopLeftColor = New LaMarvin.Windows.Forms.ColorPicker
+        Me.WinPopup1 = New WinPopup.WinPopup
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox
+        Me.Label9 = New System.Windows.Forms.Label
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.TextBox1 = New System.Windows.Forms.TextBox
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.TextBox15 = New System.Windows.Forms.TextBox
+        Me.Label8 = New System.Windows.Forms.Label
+        Me.ComboBox5 = New vbWindowsUI.FlatComboBox
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.RadioButton2 = New System.Windows.Forms.RadioButton
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.ComboBox1 = New vbWindowsUI.FlatComboBox
+        Me.CheckBox3 = New System.Windows.Forms.CheckBox
+        Me.TxtMoneda3 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda1 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.Label24 = New System.Windows.Forms.Label
+        Me.Label29 = New System.Windows.Forms.Label
+        Me.TextBox6 = New System.Windows.Forms.TextBox
+        Me.Label30 = New System.Windows.Forms.Label
+        Me.Label31 = New System.Windows.Forms.Label
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.RadioButton1 = New System.Windows.Forms.RadioButton
+        Me.TextBox5 = New System.Windows.Forms.TextBox
+        Me.Label27 = New System.Windows.Forms.Label
+        Me.Label21 = New System.Windows.Forms.Label
+        Me.TextBox10 = New System.Windows.Forms.TextBox
+        Me.TextBox7 = New System.Windows.Forms.TextBox
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.Label14 = New System.Windows.Forms.Label
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.cmdProceso = New System.Windows.Forms.Button
+        Me.cmdSalir = New System.Windows.Forms.Button
+        Me.cmdLimpiar = New System.Windows.Forms.Button
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.GroupBox2.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'BottomRightColor
+        '
+        Me.BottomRightColor.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.BottomRightColor.Color = System.Drawing.Color.PapayaWhip
+        Me.BottomRightColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
+        Me.BottomRightColor.Location = New System.Drawing.Point(732, 305)
+        Me.BottomRightColor.Name = "BottomRightColor"
+        Me.BottomRightColor.Size = New System.Drawing.Size(12, 12)
+        Me.BottomRightColor.TabIndex = 13
+        Me.BottomRightColor.Text = "ColorPicker1"
+        Me.BottomRightColor.TextDisplayed = False
+        '
+        'TopLeftColor
+        '
+        Me.TopLeftColor.Color = System.Drawing.Color.SteelBlue
+        Me.TopLeftColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
+        Me.TopLeftColor.ForeColor = System.Drawing.Color.Cyan
+        Me.TopLeftColor.Location = New System.Drawing.Point(0, 0)
+        Me.TopLeftColor.Name = "TopLeftColor"
+        Me.TopLeftColor.Size = New System.Drawing.Size(12, 12)
+        Me.TopLeftColor.TabIndex = 14
+        Me.TopLeftColor.Text = "ColorPicker1"
+        Me.TopLeftColor.TextDisplayed = False
+        '
+        'WinPopup1
+        '
+        Me.WinPopup1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.WinPopup1.BackColor = System.Drawing.SystemColors.ActiveCaption
+        Me.WinPopup1.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.WinPopup1.Location = New System.Drawing.Point(508, 202)
+        Me.WinPopup1.Name = "WinPopup1"
+        Me.WinPopup1.Size = New System.Drawing.Size(224, 96)
+        Me.WinPopup1.TabIndex = 90
+        Me.WinPopup1.Visible = False
+        Me.WinPopup1.WinPopupAutoHide = False
+        Me.WinPopup1.WinPopupAutoShow = False
+        Me.WinPopup1.WinPopupGosth = False
+        Me.WinPopup1.WinPopupGosthSpeed = 25
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.BackColor = System.Drawing.Color.Transparent
+        Me.GroupBox2.Controls.Add(Me.Label9)
+        Me.GroupBox2.Controls.Add(Me.Label4)
+        Me.GroupBox2.Controls.Add(Me.TextBox1)
+        Me.GroupBox2.Controls.Add(Me.Label7)
+        Me.GroupBox2.Controls.Add(Me.TextBox15)
+        Me.GroupBox2.Controls.Add(Me.Label8)
+        Me.GroupBox2.Controls.Add(Me.ComboBox5)
+        Me.GroupBox2.Controls.Add(Me.Label1)
+        Me.GroupBox2.Controls.Add(Me.RadioButton2)
+        Me.GroupBox2.Controls.Add(Me.Label3)
+        Me.GroupBox2.Controls.Add(Me.ComboBox1)
+        Me.GroupBox2.Controls.Add(Me.CheckBox3)
+        Me.GroupBox2.Controls.Add(Me.TxtMoneda3)
+        Me.GroupBox2.Controls.Add(Me.TxtMoneda1)
+        Me.GroupBox2.Controls.Add(Me.Label5)
+        Me.GroupBox2.Controls.Add(Me.Label24)
+        Me.GroupBox2.Controls.Add(Me.Label29)
+        Me.GroupBox2.Controls.Add(Me.TextBox6)
+        Me.GroupBox2.Controls.Add(Me.Label30)
+        Me.GroupBox2.Controls.Add(Me.Label31)
+        Me.GroupBox2.Controls.Add(Me.Label2)
+        Me.GroupBox2.Controls.Add(Me.RadioButton1)
+        Me.GroupBox2.Location = New System.Drawing.Point(8, 16)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(624, 280)
+        Me.GroupBox2.TabIndex = 0
+        Me.GroupBox2.TabStop = False
+        Me.GroupBox2.Text = "Parametros"
+        '
+        'Label9
+        '
+        Me.Label9.BackColor = System.Drawing.Color.Transparent
+        Me.Label9.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label9.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label9.Location = New System.Drawing.Point(272, 144)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(344, 24)
+        Me.Label9.TabIndex = 220
+        Me.Label9.Text = "Evaluará las ventas y los presupuestos de los ultimos dos meses anteriores a la f" & _
+            "echa ingresada"
+        Me.Label9.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label4
+        '
+        Me.Label4.BackColor = System.Drawing.Color.Transparent
+        Me.Label4.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label4.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label4.Location = New System.Drawing.Point(-8, 176)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(176, 24)
+        Me.Label4.TabIndex = 218
+        Me.Label4.Text = "Código de Vendedor Actualizado"
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label4.Visible = False
+        '
+        'TextBox1
+        '
+        Me.TextBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox1.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox1.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox1.Location = New System.Drawing.Point(176, 176)
+        Me.TextBox1.MaxLength = 5
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox1.TabIndex = 217
+        Me.TextBox1.Text = "TEXTBOX1"
+        Me.TextBox1.Visible = False
+        '
+        'Label7
+        '
+        Me.Label7.BackColor = System.Drawing.Color.Transparent
+        Me.Label7.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label7.Location = New System.Drawing.Point(272, 176)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(344, 24)
+        Me.Label7.TabIndex = 219
+        Me.Label7.Text = "label7"
+        Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Label7.Visible = False
+        '
+        'TextBox15
+        '
+        Me.TextBox15.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox15.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox15.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox15.Location = New System.Drawing.Point(176, 144)
+        Me.TextBox15.MaxLength = 10
+        Me.TextBox15.Name = "TextBox15"
+        Me.TextBox15.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox15.TabIndex = 215
+        Me.TextBox15.Text = "TEXTBOX15"
+        '
+        'Label8
+        '
+        Me.Label8.BackColor = System.Drawing.Color.Transparent
+        Me.Label8.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label8.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label8.Location = New System.Drawing.Point(24, 144)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(136, 16)
+        Me.Label8.TabIndex = 216
+        Me.Label8.Text = "Evaluar en Fecha"
+        Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'ComboBox5
+        '
+        Me.ComboBox5.Location = New System.Drawing.Point(176, 296)
+        Me.ComboBox5.Name = "ComboBox5"
+        Me.ComboBox5.Size = New System.Drawing.Size(128, 21)
+        Me.ComboBox5.TabIndex = 214
+        '
+        'Label1
+        '
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label1.Location = New System.Drawing.Point(48, 296)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(120, 24)
+        Me.Label1.TabIndex = 213
+        Me.Label1.Text = "Moneda Principal"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'RadioButton2
+        '
+        Me.RadioButton2.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.RadioButton2.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.RadioButton2.Location = New System.Drawing.Point(280, 344)
+        Me.RadioButton2.Name = "RadioButton2"
+        Me.RadioButton2.Size = New System.Drawing.Size(176, 23)
+        Me.RadioButton2.TabIndex = 10
+        Me.RadioButton2.Text = "Por Porcentaje"
+        '
+        'Label3
+        '
+        Me.Label3.BackColor = System.Drawing.Color.Transparent
+        Me.Label3.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label3.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label3.Location = New System.Drawing.Point(48, 296)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(120, 24)
+        Me.Label3.TabIndex = 211
+        Me.Label3.Text = "Tipo Cliente"
+        Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'ComboBox1
+        '
+        Me.ComboBox1.Location = New System.Drawing.Point(176, 296)
+        Me.ComboBox1.Name = "ComboBox1"
+        Me.ComboBox1.Size = New System.Drawing.Size(128, 21)
+        Me.ComboBox1.TabIndex = 5
+        '
+        'CheckBox3
+        '
+        Me.CheckBox3.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.CheckBox3.BackColor = System.Drawing.Color.Transparent
+        Me.CheckBox3.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.CheckBox3.Location = New System.Drawing.Point(176, 288)
+        Me.CheckBox3.Name = "CheckBox3"
+        Me.CheckBox3.Size = New System.Drawing.Size(328, 24)
+        Me.CheckBox3.TabIndex = 4
+        Me.CheckBox3.Text = "CheckBox3"
+        Me.CheckBox3.UseVisualStyleBackColor = False
+        '
+        'TxtMoneda3
+        '
+        Me.TxtMoneda3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda3.Location = New System.Drawing.Point(176, 344)
+        Me.TxtMoneda3.MaxLength = 9
+        Me.TxtMoneda3.Name = "TxtMoneda3"
+        Me.TxtMoneda3.Size = New System.Drawing.Size(64, 20)
+        Me.TxtMoneda3.TabIndex = 8
+        Me.TxtMoneda3.Text = "TxtMoneda3"
+        Me.TxtMoneda3.TxtMonedaBase = "0"
+        Me.TxtMoneda3.TxtMonedaDecimales = Nothing
+        '
+        'TxtMoneda1
+        '
+        Me.TxtMoneda1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda1.Location = New System.Drawing.Point(176, 320)
+        Me.TxtMoneda1.MaxLength = 9
+        Me.TxtMoneda1.Name = "TxtMoneda1"
+        Me.TxtMoneda1.Size = New System.Drawing.Size(88, 20)
+        Me.TxtMoneda1.TabIndex = 7
+        Me.TxtMoneda1.Text = "TxtMoneda1"
+        Me.TxtMoneda1.TxtMonedaBase = "0"
+        Me.TxtMoneda1.TxtMonedaDecimales = Nothing
+        '
+        'Label5
+        '
+        Me.Label5.BackColor = System.Drawing.Color.Transparent
+        Me.Label5.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label5.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label5.Location = New System.Drawing.Point(240, 344)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(24, 24)
+        Me.Label5.TabIndex = 202
+        Me.Label5.Text = " %"
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label24
+        '
+        Me.Label24.BackColor = System.Drawing.Color.Transparent
+        Me.Label24.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label24.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label24.Location = New System.Drawing.Point(0, 344)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Size = New System.Drawing.Size(176, 24)
+        Me.Label24.TabIndex = 199
+        Me.Label24.Text = "Hasta Cliente"
+        Me.Label24.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label29
+        '
+        Me.Label29.BackColor = System.Drawing.Color.Transparent
+        Me.Label29.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label29.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label29.Location = New System.Drawing.Point(-8, 112)
+        Me.Label29.Name = "Label29"
+        Me.Label29.Size = New System.Drawing.Size(176, 24)
+        Me.Label29.TabIndex = 196
+        Me.Label29.Text = "Código de Vendedor Inactivo"
+        Me.Label29.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox6
+        '
+        Me.TextBox6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox6.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox6.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox6.Location = New System.Drawing.Point(176, 112)
+        Me.TextBox6.MaxLength = 5
+        Me.TextBox6.Name = "TextBox6"
+        Me.TextBox6.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox6.TabIndex = 0
+        Me.TextBox6.Text = "TEXTBOX6"
+        '
+        'Label30
+        '
+        Me.Label30.BackColor = System.Drawing.Color.Transparent
+        Me.Label30.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label30.Location = New System.Drawing.Point(272, 112)
+        Me.Label30.Name = "Label30"
+        Me.Label30.Size = New System.Drawing.Size(344, 24)
+        Me.Label30.TabIndex = 197
+        Me.Label30.Text = "label30"
+        Me.Label30.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label31
+        '
+        Me.Label31.BackColor = System.Drawing.Color.Transparent
+        Me.Label31.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label31.Location = New System.Drawing.Point(384, 344)
+        Me.Label31.Name = "Label31"
+        Me.Label31.Size = New System.Drawing.Size(344, 24)
+        Me.Label31.TabIndex = 198
+        Me.Label31.Text = "label31"
+        Me.Label31.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label2
+        '
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.ForeColor = System.Drawing.Color.Black
+        Me.Label2.Location = New System.Drawing.Point(16, 40)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(608, 40)
+        Me.Label2.TabIndex = 1
+        Me.Label2.Text = "Label2"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.Label2.Visible = False
+        '
+        'RadioButton1
+        '
+        Me.RadioButton1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.RadioButton1.Location = New System.Drawing.Point(280, 320)
+        Me.RadioButton1.Name = "RadioButton1"
+        Me.RadioButton1.Size = New System.Drawing.Size(176, 23)
+        Me.RadioButton1.TabIndex = 9
+        Me.RadioButton1.Text = "Por Importe"
+        '
+        'TextBox5
+        '
+        Me.TextBox5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox5.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox5.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox5.Location = New System.Drawing.Point(440, 368)
+        Me.TextBox5.MaxLength = 5
+        Me.TextBox5.Name = "TextBox5"
+        Me.TextBox5.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox5.TabIndex = 1
+        Me.TextBox5.Text = "TEXTBOX5"
+        '
+        'Label27
+        '
+        Me.Label27.BackColor = System.Drawing.Color.Transparent
+        Me.Label27.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label27.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label27.Location = New System.Drawing.Point(0, 368)
+        Me.Label27.Name = "Label27"
+        Me.Label27.Size = New System.Drawing.Size(176, 24)
+        Me.Label27.TabIndex = 191
+        Me.Label27.Text = "Hasta rubro"
+        Me.Label27.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label21
+        '
+        Me.Label21.BackColor = System.Drawing.Color.Transparent
+        Me.Label21.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label21.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label21.Location = New System.Drawing.Point(-8, 352)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(176, 24)
+        Me.Label21.TabIndex = 171
+        Me.Label21.Text = "Desde rubro"
+        Me.Label21.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox10
+        '
+        Me.TextBox10.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox10.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox10.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox10.Location = New System.Drawing.Point(192, 368)
+        Me.TextBox10.MaxLength = 5
+        Me.TextBox10.Name = "TextBox10"
+        Me.TextBox10.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox10.TabIndex = 3
+        Me.TextBox10.Text = "TEXTBOX10"
+        '
+        'TextBox7
+        '
+        Me.TextBox7.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox7.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox7.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox7.Location = New System.Drawing.Point(184, 336)
+        Me.TextBox7.MaxLength = 5
+        Me.TextBox7.Name = "TextBox7"
+        Me.TextBox7.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox7.TabIndex = 2
+        Me.TextBox7.Text = "TEXTBOX7"
+        '
+        'Label6
+        '
+        Me.Label6.BackColor = System.Drawing.Color.Transparent
+        Me.Label6.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label6.Location = New System.Drawing.Point(288, 336)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(344, 24)
+        Me.Label6.TabIndex = 179
+        Me.Label6.Text = "label6"
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label14
+        '
+        Me.Label14.BackColor = System.Drawing.Color.Transparent
+        Me.Label14.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label14.Location = New System.Drawing.Point(280, 384)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(344, 24)
+        Me.Label14.TabIndex = 185
+        Me.Label14.Text = "label14"
+        Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.BackColor = System.Drawing.Color.Transparent
+        Me.GroupBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 15.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.GroupBox1.Location = New System.Drawing.Point(8, 280)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(624, 8)
+        Me.GroupBox1.TabIndex = 500
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = " A T E N C I O N  !!!"
+        '
+        'cmdProceso
+        '
+        Me.cmdProceso.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdProceso.BackColor = System.Drawing.Color.Transparent
+        Me.cmdProceso.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdProceso.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdProceso.Location = New System.Drawing.Point(640, 33)
+        Me.cmdProceso.Name = "cmdProceso"
+        Me.cmdProceso.Size = New System.Drawing.Size(96, 80)
+        Me.cmdProceso.TabIndex = 10
+        Me.cmdProceso.Text = "&Procesar"
+        Me.cmdProceso.UseVisualStyleBackColor = False
+        '
+        'cmdSalir
+        '
+        Me.cmdSalir.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdSalir.BackColor = System.Drawing.Color.Transparent
+        Me.cmdSalir.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdSalir.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdSalir.Location = New System.Drawing.Point(640, 209)
+        Me.cmdSalir.Name = "cmdSalir"
+        Me.cmdSalir.Size = New System.Drawing.Size(96, 80)
+        Me.cmdSalir.TabIndex = 12
+        Me.cmdSalir.Text = "&Salir"
+        Me.cmdSalir.UseVisualStyleBackColor = False
+        '
+        'cmdLimpiar
+        '
+        Me.cmdLimpiar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdLimpiar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdLimpiar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdLimpiar.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdLimpiar.Location = New System.Drawing.Point(640, 121)
+        Me.cmdLimpiar.Name = "cmdLimpiar"
+        Me.cmdLimpiar.Size = New System.Drawing.Size(96, 80)
+        Me.cmdLimpiar.TabIndex = 11
+        Me.cmdLimpiar.Text = "&Limpiar"
+        Me.cmdLimpiar.UseVisualStyleBackColor = False
+        '
+        'Timer1
+        '
+        Me.Timer1.Enabled = True
+        Me.Timer1.Interval = 700
+        '
+        'ProcesoActualizacionDeClientesInactivos
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(744, 317)
+        Me.Controls.Add(Me.WinPopup1)
+        Me.Controls.Add(Me.GroupBox2)
+        Me.Controls.Add(Me.cmdLimpiar)
+        Me.Controls.Add(Me.cmdProceso)
+        Me.Controls.Add(Me.BottomRightColor)
+        Me.Controls.Add(Me.TopLeftColor)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.TextBox5)
+        Me.Controls.Add(Me.TextBox10)
+        Me.Controls.Add(Me.TextBox7)
+        Me.Controls.Add(Me.Label27)
+        Me.Controls.Add(Me.Label21)
+        Me.Controls.Add(Me.Label14)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.cmdSalir)
+        Me.Name = "ProcesoActualizacionDeClientesInactivos"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Proceso Actualización de Clientes Inactivos"
+        Me.GroupBox2.ResumeLayout(False)
+        Me.GroupBox2.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+End Class
+End Namespace

@@ -1,0 +1,812 @@
+Namespace stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class RangoPedidosporArticulo
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents cmdLimpiar As System.Windows.Forms.Button
+    Friend WithEvents cmdMostrar As System.Windows.Forms.Button
+    Friend WithEvents BottomRightColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents Tool As System.Windows.Forms.ToolTip
+    Friend WithEvents TopLeftColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents WinPopup1 As WinPopup.WinPopup
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox10 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox11 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox12 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox13 As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox3 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents CheckBox6 As vbWindowsUI.FlatCheckBox
+    Friend WithEvents CheckBox5 As vbWindowsUI.FlatCheckBox
+    Friend WithEvents CheckBox4 As vbWindowsUI.FlatCheckBox
+    Friend WithEvents ComboBox3 As vbWindowsUI.FlatComboBox
+    Friend WithEvents FlatComboBox1 As vbWindowsUI.FlatComboBox
+    Friend WithEvents ComboBox1 As vbWindowsUI.FlatComboBox
+    Friend WithEvents cmdLimpiar3 As System.Windows.Forms.Button
+    Friend WithEvents cmdLimpiar2 As System.Windows.Forms.Button
+    Friend WithEvents cmdLimpiar1 As System.Windows.Forms.Button
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda1 As TxtMoneda.TxtMoneda
+    Friend WithEvents ComboBox2 As vbWindowsUI.FlatComboBox
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Me.cmdLimpiar = New System.Windows.Forms.Button
+        Me.cmdMostrar = New System.Windows.Forms.Button
+        Me.BottomRightColor = New LaMarvin.Windows.Forms.ColorPicker
+        Me.Tool = New System.Windows.Forms.ToolTip(Me.components)
+        Me.TopLeftColor = New LaMarvin.Windows.Forms.ColorPicker
+        Me.WinPopup1 = New WinPopup.WinPopup
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.CheckBox6 = New vbWindowsUI.FlatCheckBox
+        Me.CheckBox5 = New vbWindowsUI.FlatCheckBox
+        Me.CheckBox4 = New vbWindowsUI.FlatCheckBox
+        Me.ComboBox3 = New vbWindowsUI.FlatComboBox
+        Me.FlatComboBox1 = New vbWindowsUI.FlatComboBox
+        Me.ComboBox1 = New vbWindowsUI.FlatComboBox
+        Me.cmdLimpiar3 = New System.Windows.Forms.Button
+        Me.cmdLimpiar2 = New System.Windows.Forms.Button
+        Me.cmdLimpiar1 = New System.Windows.Forms.Button
+        Me.Label15 = New System.Windows.Forms.Label
+        Me.Label16 = New System.Windows.Forms.Label
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.Label24 = New System.Windows.Forms.Label
+        Me.Label29 = New System.Windows.Forms.Label
+        Me.TextBox5 = New System.Windows.Forms.TextBox
+        Me.TextBox6 = New System.Windows.Forms.TextBox
+        Me.Label30 = New System.Windows.Forms.Label
+        Me.Label31 = New System.Windows.Forms.Label
+        Me.CheckBox3 = New System.Windows.Forms.CheckBox
+        Me.Label27 = New System.Windows.Forms.Label
+        Me.Label26 = New System.Windows.Forms.Label
+        Me.Label25 = New System.Windows.Forms.Label
+        Me.Label10 = New System.Windows.Forms.Label
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.Label17 = New System.Windows.Forms.Label
+        Me.Label20 = New System.Windows.Forms.Label
+        Me.Label21 = New System.Windows.Forms.Label
+        Me.TextBox10 = New System.Windows.Forms.TextBox
+        Me.TextBox11 = New System.Windows.Forms.TextBox
+        Me.TextBox12 = New System.Windows.Forms.TextBox
+        Me.TextBox13 = New System.Windows.Forms.TextBox
+        Me.TextBox7 = New System.Windows.Forms.TextBox
+        Me.TextBox4 = New System.Windows.Forms.TextBox
+        Me.TextBox3 = New System.Windows.Forms.TextBox
+        Me.TextBox2 = New System.Windows.Forms.TextBox
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.Label14 = New System.Windows.Forms.Label
+        Me.Label13 = New System.Windows.Forms.Label
+        Me.Label12 = New System.Windows.Forms.Label
+        Me.Label11 = New System.Windows.Forms.Label
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox
+        Me.Label22 = New System.Windows.Forms.Label
+        Me.Label23 = New System.Windows.Forms.Label
+        Me.TxtMoneda1 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.ComboBox2 = New vbWindowsUI.FlatComboBox
+        Me.GroupBox2.SuspendLayout()
+        Me.GroupBox1.SuspendLayout()
+        Me.GroupBox3.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'cmdLimpiar
+        '
+        Me.cmdLimpiar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdLimpiar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdLimpiar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdLimpiar.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdLimpiar.Location = New System.Drawing.Point(640, 48)
+        Me.cmdLimpiar.Name = "cmdLimpiar"
+        Me.cmdLimpiar.Size = New System.Drawing.Size(96, 23)
+        Me.cmdLimpiar.TabIndex = 4
+        Me.cmdLimpiar.Text = "&Limpiar"
+        '
+        'cmdMostrar
+        '
+        Me.cmdMostrar.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdMostrar.BackColor = System.Drawing.Color.Transparent
+        Me.cmdMostrar.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdMostrar.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdMostrar.Location = New System.Drawing.Point(640, 24)
+        Me.cmdMostrar.Name = "cmdMostrar"
+        Me.cmdMostrar.Size = New System.Drawing.Size(96, 23)
+        Me.cmdMostrar.TabIndex = 3
+        Me.cmdMostrar.Text = "&Visualizar"
+        '
+        'BottomRightColor
+        '
+        Me.BottomRightColor.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.BottomRightColor.Color = System.Drawing.Color.PapayaWhip
+        Me.BottomRightColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
+        Me.BottomRightColor.Location = New System.Drawing.Point(732, 543)
+        Me.BottomRightColor.Name = "BottomRightColor"
+        Me.BottomRightColor.Size = New System.Drawing.Size(12, 12)
+        Me.BottomRightColor.TabIndex = 5
+        Me.BottomRightColor.Text = "ColorPicker1"
+        Me.BottomRightColor.TextDisplayed = False
+        '
+        'TopLeftColor
+        '
+        Me.TopLeftColor.Color = System.Drawing.Color.SteelBlue
+        Me.TopLeftColor.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
+        Me.TopLeftColor.ForeColor = System.Drawing.Color.Cyan
+        Me.TopLeftColor.Location = New System.Drawing.Point(0, 0)
+        Me.TopLeftColor.Name = "TopLeftColor"
+        Me.TopLeftColor.Size = New System.Drawing.Size(12, 12)
+        Me.TopLeftColor.TabIndex = 6
+        Me.TopLeftColor.Text = "ColorPicker1"
+        Me.TopLeftColor.TextDisplayed = False
+        '
+        'WinPopup1
+        '
+        Me.WinPopup1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.WinPopup1.BackColor = System.Drawing.SystemColors.ActiveCaption
+        Me.WinPopup1.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.WinPopup1.Location = New System.Drawing.Point(508, 429)
+        Me.WinPopup1.Name = "WinPopup1"
+        Me.WinPopup1.Size = New System.Drawing.Size(224, 96)
+        Me.WinPopup1.TabIndex = 90
+        Me.WinPopup1.Visible = False
+        Me.WinPopup1.WinPopupAutoHide = False
+        Me.WinPopup1.WinPopupAutoShow = False
+        Me.WinPopup1.WinPopupGosth = False
+        Me.WinPopup1.WinPopupGosthSpeed = 25
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.BackColor = System.Drawing.Color.Transparent
+        Me.GroupBox2.Controls.Add(Me.GroupBox1)
+        Me.GroupBox2.Controls.Add(Me.Label24)
+        Me.GroupBox2.Controls.Add(Me.Label29)
+        Me.GroupBox2.Controls.Add(Me.TextBox5)
+        Me.GroupBox2.Controls.Add(Me.TextBox6)
+        Me.GroupBox2.Controls.Add(Me.Label30)
+        Me.GroupBox2.Controls.Add(Me.Label31)
+        Me.GroupBox2.Controls.Add(Me.CheckBox3)
+        Me.GroupBox2.Controls.Add(Me.Label27)
+        Me.GroupBox2.Controls.Add(Me.Label26)
+        Me.GroupBox2.Controls.Add(Me.Label25)
+        Me.GroupBox2.Controls.Add(Me.Label10)
+        Me.GroupBox2.Controls.Add(Me.Label7)
+        Me.GroupBox2.Controls.Add(Me.Label17)
+        Me.GroupBox2.Controls.Add(Me.Label20)
+        Me.GroupBox2.Controls.Add(Me.Label21)
+        Me.GroupBox2.Controls.Add(Me.TextBox10)
+        Me.GroupBox2.Controls.Add(Me.TextBox11)
+        Me.GroupBox2.Controls.Add(Me.TextBox12)
+        Me.GroupBox2.Controls.Add(Me.TextBox13)
+        Me.GroupBox2.Controls.Add(Me.TextBox7)
+        Me.GroupBox2.Controls.Add(Me.TextBox4)
+        Me.GroupBox2.Controls.Add(Me.TextBox3)
+        Me.GroupBox2.Controls.Add(Me.TextBox2)
+        Me.GroupBox2.Controls.Add(Me.Label6)
+        Me.GroupBox2.Controls.Add(Me.Label5)
+        Me.GroupBox2.Controls.Add(Me.Label4)
+        Me.GroupBox2.Controls.Add(Me.Label3)
+        Me.GroupBox2.Controls.Add(Me.Label14)
+        Me.GroupBox2.Controls.Add(Me.Label13)
+        Me.GroupBox2.Controls.Add(Me.Label12)
+        Me.GroupBox2.Controls.Add(Me.Label11)
+        Me.GroupBox2.Location = New System.Drawing.Point(8, 8)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(624, 400)
+        Me.GroupBox2.TabIndex = 0
+        Me.GroupBox2.TabStop = False
+        Me.GroupBox2.Text = "Parametros del Informe"
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.BackColor = System.Drawing.Color.Transparent
+        Me.GroupBox1.Controls.Add(Me.CheckBox6)
+        Me.GroupBox1.Controls.Add(Me.CheckBox5)
+        Me.GroupBox1.Controls.Add(Me.CheckBox4)
+        Me.GroupBox1.Controls.Add(Me.ComboBox3)
+        Me.GroupBox1.Controls.Add(Me.FlatComboBox1)
+        Me.GroupBox1.Controls.Add(Me.ComboBox1)
+        Me.GroupBox1.Controls.Add(Me.cmdLimpiar3)
+        Me.GroupBox1.Controls.Add(Me.cmdLimpiar2)
+        Me.GroupBox1.Controls.Add(Me.cmdLimpiar1)
+        Me.GroupBox1.Controls.Add(Me.Label15)
+        Me.GroupBox1.Controls.Add(Me.Label16)
+        Me.GroupBox1.Controls.Add(Me.Label1)
+        Me.GroupBox1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.GroupBox1.Location = New System.Drawing.Point(280, 288)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(320, 96)
+        Me.GroupBox1.TabIndex = 302
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "Ordenado por"
+        '
+        'CheckBox6
+        '
+        Me.CheckBox6.Location = New System.Drawing.Point(264, 65)
+        Me.CheckBox6.Name = "CheckBox6"
+        Me.CheckBox6.Size = New System.Drawing.Size(48, 20)
+        Me.CheckBox6.TabIndex = 31
+        Me.CheckBox6.Text = "FlatCheckBox1"
+        '
+        'CheckBox5
+        '
+        Me.CheckBox5.Location = New System.Drawing.Point(264, 41)
+        Me.CheckBox5.Name = "CheckBox5"
+        Me.CheckBox5.Size = New System.Drawing.Size(48, 20)
+        Me.CheckBox5.TabIndex = 30
+        Me.CheckBox5.Text = "FlatCheckBox1"
+        '
+        'CheckBox4
+        '
+        Me.CheckBox4.Location = New System.Drawing.Point(264, 16)
+        Me.CheckBox4.Name = "CheckBox4"
+        Me.CheckBox4.Size = New System.Drawing.Size(48, 20)
+        Me.CheckBox4.TabIndex = 29
+        Me.CheckBox4.Text = "FlatCheckBox1"
+        '
+        'ComboBox3
+        '
+        Me.ComboBox3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox3.Location = New System.Drawing.Point(96, 65)
+        Me.ComboBox3.Name = "ComboBox3"
+        Me.ComboBox3.Size = New System.Drawing.Size(120, 21)
+        Me.ComboBox3.TabIndex = 25
+        '
+        'FlatComboBox1
+        '
+        Me.FlatComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.FlatComboBox1.Location = New System.Drawing.Point(96, 41)
+        Me.FlatComboBox1.Name = "FlatComboBox1"
+        Me.FlatComboBox1.Size = New System.Drawing.Size(120, 21)
+        Me.FlatComboBox1.TabIndex = 24
+        '
+        'ComboBox1
+        '
+        Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox1.Location = New System.Drawing.Point(96, 16)
+        Me.ComboBox1.Name = "ComboBox1"
+        Me.ComboBox1.Size = New System.Drawing.Size(120, 21)
+        Me.ComboBox1.TabIndex = 23
+        '
+        'cmdLimpiar3
+        '
+        Me.cmdLimpiar3.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdLimpiar3.Location = New System.Drawing.Point(224, 65)
+        Me.cmdLimpiar3.Name = "cmdLimpiar3"
+        Me.cmdLimpiar3.Size = New System.Drawing.Size(30, 20)
+        Me.cmdLimpiar3.TabIndex = 19
+        Me.cmdLimpiar3.Text = "Button3"
+        '
+        'cmdLimpiar2
+        '
+        Me.cmdLimpiar2.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdLimpiar2.Location = New System.Drawing.Point(224, 41)
+        Me.cmdLimpiar2.Name = "cmdLimpiar2"
+        Me.cmdLimpiar2.Size = New System.Drawing.Size(30, 20)
+        Me.cmdLimpiar2.TabIndex = 18
+        Me.cmdLimpiar2.Text = "Button2"
+        '
+        'cmdLimpiar1
+        '
+        Me.cmdLimpiar1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdLimpiar1.Location = New System.Drawing.Point(224, 16)
+        Me.cmdLimpiar1.Name = "cmdLimpiar1"
+        Me.cmdLimpiar1.Size = New System.Drawing.Size(30, 20)
+        Me.cmdLimpiar1.TabIndex = 17
+        Me.cmdLimpiar1.Text = "Button1"
+        '
+        'Label15
+        '
+        Me.Label15.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label15.Location = New System.Drawing.Point(8, 41)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(85, 20)
+        Me.Label15.TabIndex = 15
+        Me.Label15.Text = "Label15"
+        Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label16
+        '
+        Me.Label16.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label16.Location = New System.Drawing.Point(8, 65)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(85, 20)
+        Me.Label16.TabIndex = 16
+        Me.Label16.Text = "Label16"
+        Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label1
+        '
+        Me.Label1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label1.Location = New System.Drawing.Point(8, 16)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(85, 20)
+        Me.Label1.TabIndex = 14
+        Me.Label1.Text = "Label1"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label24
+        '
+        Me.Label24.BackColor = System.Drawing.Color.Transparent
+        Me.Label24.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label24.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label24.Location = New System.Drawing.Point(0, 56)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Size = New System.Drawing.Size(176, 24)
+        Me.Label24.TabIndex = 19
+        Me.Label24.Text = "Hasta vendedor"
+        Me.Label24.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label29
+        '
+        Me.Label29.BackColor = System.Drawing.Color.Transparent
+        Me.Label29.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label29.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label29.Location = New System.Drawing.Point(0, 32)
+        Me.Label29.Name = "Label29"
+        Me.Label29.Size = New System.Drawing.Size(176, 24)
+        Me.Label29.TabIndex = 18
+        Me.Label29.Text = "Desde vendedor"
+        Me.Label29.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox5
+        '
+        Me.TextBox5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox5.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox5.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox5.Location = New System.Drawing.Point(176, 56)
+        Me.TextBox5.MaxLength = 5
+        Me.TextBox5.Name = "TextBox5"
+        Me.TextBox5.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox5.TabIndex = 5
+        Me.TextBox5.Text = "TEXTBOX5"
+        '
+        'TextBox6
+        '
+        Me.TextBox6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox6.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox6.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox6.Location = New System.Drawing.Point(176, 32)
+        Me.TextBox6.MaxLength = 5
+        Me.TextBox6.Name = "TextBox6"
+        Me.TextBox6.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox6.TabIndex = 4
+        Me.TextBox6.Text = "TEXTBOX6"
+        '
+        'Label30
+        '
+        Me.Label30.BackColor = System.Drawing.Color.Transparent
+        Me.Label30.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label30.Location = New System.Drawing.Point(272, 32)
+        Me.Label30.Name = "Label30"
+        Me.Label30.Size = New System.Drawing.Size(344, 24)
+        Me.Label30.TabIndex = 32
+        Me.Label30.Text = "label30"
+        Me.Label30.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label31
+        '
+        Me.Label31.BackColor = System.Drawing.Color.Transparent
+        Me.Label31.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label31.Location = New System.Drawing.Point(272, 56)
+        Me.Label31.Name = "Label31"
+        Me.Label31.Size = New System.Drawing.Size(344, 24)
+        Me.Label31.TabIndex = 33
+        Me.Label31.Text = "label31"
+        Me.Label31.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'CheckBox3
+        '
+        Me.CheckBox3.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.CheckBox3.BackColor = System.Drawing.Color.Transparent
+        Me.CheckBox3.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.CheckBox3.Location = New System.Drawing.Point(40, 368)
+        Me.CheckBox3.Name = "CheckBox3"
+        Me.CheckBox3.Size = New System.Drawing.Size(136, 24)
+        Me.CheckBox3.TabIndex = 42
+        Me.CheckBox3.Text = "CheckBox3"
+        '
+        'Label27
+        '
+        Me.Label27.BackColor = System.Drawing.Color.Transparent
+        Me.Label27.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label27.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label27.Location = New System.Drawing.Point(0, 104)
+        Me.Label27.Name = "Label27"
+        Me.Label27.Size = New System.Drawing.Size(176, 24)
+        Me.Label27.TabIndex = 21
+        Me.Label27.Text = "Hasta Cliente"
+        Me.Label27.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label26
+        '
+        Me.Label26.BackColor = System.Drawing.Color.Transparent
+        Me.Label26.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label26.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label26.Location = New System.Drawing.Point(0, 200)
+        Me.Label26.Name = "Label26"
+        Me.Label26.Size = New System.Drawing.Size(176, 24)
+        Me.Label26.TabIndex = 25
+        Me.Label26.Text = "Hasta Moneda"
+        Me.Label26.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label25
+        '
+        Me.Label25.BackColor = System.Drawing.Color.Transparent
+        Me.Label25.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label25.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label25.Location = New System.Drawing.Point(0, 152)
+        Me.Label25.Name = "Label25"
+        Me.Label25.Size = New System.Drawing.Size(176, 24)
+        Me.Label25.TabIndex = 23
+        Me.Label25.Text = "Hasta Codigo"
+        Me.Label25.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label10
+        '
+        Me.Label10.BackColor = System.Drawing.Color.Transparent
+        Me.Label10.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label10.Location = New System.Drawing.Point(0, 248)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(176, 24)
+        Me.Label10.TabIndex = 27
+        Me.Label10.Text = "Hasta Fecha"
+        Me.Label10.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label7
+        '
+        Me.Label7.BackColor = System.Drawing.Color.Transparent
+        Me.Label7.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label7.Location = New System.Drawing.Point(0, 224)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(176, 24)
+        Me.Label7.TabIndex = 26
+        Me.Label7.Text = "Desde Fecha"
+        Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label17
+        '
+        Me.Label17.BackColor = System.Drawing.Color.Transparent
+        Me.Label17.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label17.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label17.Location = New System.Drawing.Point(0, 176)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(176, 24)
+        Me.Label17.TabIndex = 24
+        Me.Label17.Text = "Desde Moneda"
+        Me.Label17.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label20
+        '
+        Me.Label20.BackColor = System.Drawing.Color.Transparent
+        Me.Label20.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label20.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label20.Location = New System.Drawing.Point(0, 128)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(176, 24)
+        Me.Label20.TabIndex = 22
+        Me.Label20.Text = "Desde Codigo"
+        Me.Label20.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label21
+        '
+        Me.Label21.BackColor = System.Drawing.Color.Transparent
+        Me.Label21.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label21.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label21.Location = New System.Drawing.Point(0, 80)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(176, 24)
+        Me.Label21.TabIndex = 20
+        Me.Label21.Text = "Desde Cliente"
+        Me.Label21.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox10
+        '
+        Me.TextBox10.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox10.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox10.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox10.Location = New System.Drawing.Point(176, 104)
+        Me.TextBox10.MaxLength = 5
+        Me.TextBox10.Name = "TextBox10"
+        Me.TextBox10.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox10.TabIndex = 7
+        Me.TextBox10.Text = "TEXTBOX10"
+        '
+        'TextBox11
+        '
+        Me.TextBox11.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox11.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox11.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox11.Location = New System.Drawing.Point(176, 200)
+        Me.TextBox11.MaxLength = 5
+        Me.TextBox11.Name = "TextBox11"
+        Me.TextBox11.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox11.TabIndex = 11
+        Me.TextBox11.Text = "TEXTBOX11"
+        '
+        'TextBox12
+        '
+        Me.TextBox12.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox12.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox12.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox12.Location = New System.Drawing.Point(176, 152)
+        Me.TextBox12.MaxLength = 25
+        Me.TextBox12.Name = "TextBox12"
+        Me.TextBox12.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox12.TabIndex = 9
+        Me.TextBox12.Text = "TEXTBOX12"
+        '
+        'TextBox13
+        '
+        Me.TextBox13.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox13.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox13.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox13.Location = New System.Drawing.Point(176, 248)
+        Me.TextBox13.MaxLength = 10
+        Me.TextBox13.Name = "TextBox13"
+        Me.TextBox13.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox13.TabIndex = 13
+        Me.TextBox13.Text = "TEXTBOX13"
+        '
+        'TextBox7
+        '
+        Me.TextBox7.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox7.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox7.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox7.Location = New System.Drawing.Point(176, 80)
+        Me.TextBox7.MaxLength = 5
+        Me.TextBox7.Name = "TextBox7"
+        Me.TextBox7.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox7.TabIndex = 6
+        Me.TextBox7.Text = "TEXTBOX7"
+        '
+        'TextBox4
+        '
+        Me.TextBox4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox4.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox4.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox4.Location = New System.Drawing.Point(176, 176)
+        Me.TextBox4.MaxLength = 5
+        Me.TextBox4.Name = "TextBox4"
+        Me.TextBox4.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox4.TabIndex = 10
+        Me.TextBox4.Text = "TEXTBOX4"
+        '
+        'TextBox3
+        '
+        Me.TextBox3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox3.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox3.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox3.Location = New System.Drawing.Point(176, 128)
+        Me.TextBox3.MaxLength = 25
+        Me.TextBox3.Name = "TextBox3"
+        Me.TextBox3.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox3.TabIndex = 8
+        Me.TextBox3.Text = "TEXTBOX3"
+        '
+        'TextBox2
+        '
+        Me.TextBox2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox2.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TextBox2.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TextBox2.Location = New System.Drawing.Point(176, 224)
+        Me.TextBox2.MaxLength = 10
+        Me.TextBox2.Name = "TextBox2"
+        Me.TextBox2.Size = New System.Drawing.Size(88, 20)
+        Me.TextBox2.TabIndex = 12
+        Me.TextBox2.Text = "TEXTBOX2"
+        '
+        'Label6
+        '
+        Me.Label6.BackColor = System.Drawing.Color.Transparent
+        Me.Label6.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label6.Location = New System.Drawing.Point(272, 80)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(344, 24)
+        Me.Label6.TabIndex = 34
+        Me.Label6.Text = "label6"
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label5
+        '
+        Me.Label5.BackColor = System.Drawing.Color.Transparent
+        Me.Label5.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label5.Location = New System.Drawing.Point(272, 176)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(344, 24)
+        Me.Label5.TabIndex = 38
+        Me.Label5.Text = "label5"
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label4
+        '
+        Me.Label4.BackColor = System.Drawing.Color.Transparent
+        Me.Label4.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label4.Location = New System.Drawing.Point(272, 128)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(344, 24)
+        Me.Label4.TabIndex = 36
+        Me.Label4.Text = "label4"
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label3
+        '
+        Me.Label3.BackColor = System.Drawing.Color.Transparent
+        Me.Label3.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label3.Location = New System.Drawing.Point(272, 224)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(344, 24)
+        Me.Label3.TabIndex = 40
+        Me.Label3.Text = "label3"
+        Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label14
+        '
+        Me.Label14.BackColor = System.Drawing.Color.Transparent
+        Me.Label14.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label14.Location = New System.Drawing.Point(272, 104)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(344, 24)
+        Me.Label14.TabIndex = 35
+        Me.Label14.Text = "label14"
+        Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label13
+        '
+        Me.Label13.BackColor = System.Drawing.Color.Transparent
+        Me.Label13.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label13.Location = New System.Drawing.Point(272, 200)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(344, 24)
+        Me.Label13.TabIndex = 39
+        Me.Label13.Text = "label13"
+        Me.Label13.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label12
+        '
+        Me.Label12.BackColor = System.Drawing.Color.Transparent
+        Me.Label12.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label12.Location = New System.Drawing.Point(272, 152)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(344, 24)
+        Me.Label12.TabIndex = 37
+        Me.Label12.Text = "label12"
+        Me.Label12.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label11
+        '
+        Me.Label11.BackColor = System.Drawing.Color.Transparent
+        Me.Label11.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label11.Location = New System.Drawing.Point(272, 248)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(344, 24)
+        Me.Label11.TabIndex = 41
+        Me.Label11.Text = "label11"
+        Me.Label11.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'GroupBox3
+        '
+        Me.GroupBox3.BackColor = System.Drawing.Color.Transparent
+        Me.GroupBox3.Controls.Add(Me.Label22)
+        Me.GroupBox3.Controls.Add(Me.Label23)
+        Me.GroupBox3.Controls.Add(Me.TxtMoneda1)
+        Me.GroupBox3.Controls.Add(Me.ComboBox2)
+        Me.GroupBox3.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.GroupBox3.Location = New System.Drawing.Point(8, 416)
+        Me.GroupBox3.Name = "GroupBox3"
+        Me.GroupBox3.Size = New System.Drawing.Size(320, 112)
+        Me.GroupBox3.TabIndex = 91
+        Me.GroupBox3.TabStop = False
+        Me.GroupBox3.Text = "Monedas del informe"
+        '
+        'Label22
+        '
+        Me.Label22.BackColor = System.Drawing.Color.Transparent
+        Me.Label22.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label22.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label22.Location = New System.Drawing.Point(24, 24)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(120, 24)
+        Me.Label22.TabIndex = 2
+        Me.Label22.Text = "Moneda Informe"
+        Me.Label22.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label23
+        '
+        Me.Label23.BackColor = System.Drawing.Color.Transparent
+        Me.Label23.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label23.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Label23.Location = New System.Drawing.Point(16, 56)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Size = New System.Drawing.Size(128, 24)
+        Me.Label23.TabIndex = 3
+        Me.Label23.Text = "Cotización"
+        Me.Label23.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtMoneda1
+        '
+        Me.TxtMoneda1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TxtMoneda1.Location = New System.Drawing.Point(152, 56)
+        Me.TxtMoneda1.MaxLength = 9
+        Me.TxtMoneda1.Name = "TxtMoneda1"
+        Me.TxtMoneda1.Size = New System.Drawing.Size(88, 20)
+        Me.TxtMoneda1.TabIndex = 1
+        Me.TxtMoneda1.Text = "TxtMoneda1"
+        Me.TxtMoneda1.TxtMonedaBase = "0"
+        Me.TxtMoneda1.TxtMonedaDecimales = Nothing
+        '
+        'ComboBox2
+        '
+        Me.ComboBox2.Location = New System.Drawing.Point(152, 24)
+        Me.ComboBox2.Name = "ComboBox2"
+        Me.ComboBox2.Size = New System.Drawing.Size(144, 21)
+        Me.ComboBox2.TabIndex = 0
+        '
+        'RangoPedidosporArticulo
+        '
+        Me.AllowDrop = True
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(744, 555)
+        Me.Controls.Add(Me.GroupBox3)
+        Me.Controls.Add(Me.BottomRightColor)
+        Me.Controls.Add(Me.TopLeftColor)
+        Me.Controls.Add(Me.GroupBox2)
+        Me.Controls.Add(Me.cmdMostrar)
+        Me.Controls.Add(Me.cmdLimpiar)
+        Me.Controls.Add(Me.WinPopup1)
+        Me.Name = "RangoPedidosporArticulo"
+        Me.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Movimiento Presupuestos por Productos"
+        Me.GroupBox2.ResumeLayout(False)
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox3.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+End Class
+End Namespace

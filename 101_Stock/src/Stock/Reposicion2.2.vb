@@ -1,0 +1,12 @@
+Imports System.Data.SqlClient
+
+Namespace Stock
+Partial Public Class Reposicion2
+    Inherits System.Windows.Forms.Form
+
+#Region " Código generado por el Diseñador de Windows Forms "
+
+#End Region
+
+End Class
+End Namespace

@@ -1,0 +1,6 @@
+Namespace Stock
+Partial Public Class Tamizaje
+    Inherits Form
+
+End Class
+End Namespace

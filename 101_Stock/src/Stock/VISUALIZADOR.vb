@@ -1,0 +1,30 @@
+Imports System.IO
+
+Namespace Stock
+Public Class VISUALIZADOR
+    Private Sub btncodlogo_Click(sender As Object, e As EventArgs) Handles btncodlogo.Click
+        Try
+            Dim codLogo As Long
+            If Not Long.TryParse(txtcodlogo.Text.Trim(), codLogo) Then
+                Exit Sub
+            End If
+
+            ' A null LOGOIMAGEN comes back as one zero byte, which FromStream rejects, so the box
+            ' keeps its previous image.
+            Dim buffer() As Byte = Principal.funcion.ExecuteScalar2("SELECT ISNULL(LOGOIMAGEN, 0X0) FROM LOGOS WHERE CODLOGO =" & " " & codLogo.ToString())
+            ' Left open, since a FromStream image needs its stream alive.
+            Dim ms As New MemoryStream(buffer)
+            Dim img As Image = Image.FromStream(ms)
+            'mostramos la imagen en nuestro picturebox1
+            picturebox1.Image = img
+            picturebox1.SizeMode = PictureBoxSizeMode.StretchImage
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub VISUALIZADOR_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+
+    End Sub
+End Class
+End Namespace

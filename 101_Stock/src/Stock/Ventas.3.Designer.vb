@@ -1,0 +1,7 @@
+Namespace stock
+Partial Class Ventas
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmdConsulta As System.Windows.Forms.Button
+End Class
+End Namespace

@@ -1,0 +1,6 @@
+Namespace Stock
+Partial Class VentasSalonMayoristas
+	Inherits System.Windows.Forms.Form
+
+End Class
+End Namespace

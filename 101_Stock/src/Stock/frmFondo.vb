@@ -1,0 +1,8 @@
+Namespace stock
+''' <summary>
+''' All content lives in the designer part: one borderless form showing a picture.
+''' </summary>
+Public Class frmFondo
+
+End Class
+End Namespace

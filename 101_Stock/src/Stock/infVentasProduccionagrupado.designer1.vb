@@ -1,0 +1,64 @@
+Option Strict On
+Option Explicit On
+
+Imports CrystalDecisions
+Imports CrystalDecisions.Shared
+Imports CrystalDecisions.CrystalReports
+Imports CrystalDecisions.CrystalReports.Engine
+Imports CrystalDecisions.ReportSource
+Imports System.ComponentModel
+
+Namespace stock
+<ToolboxBitmap(GetType(ExportOptions), "report.bmp")> _
+Public Class CachedinfVentasProduccionagrupado
+	Inherits System.ComponentModel.Component
+	Implements ICachedReport
+
+	Public Sub New()
+		MyBase.New
+	End Sub
+
+	Public Overridable Property IsCacheable() As Boolean Implements ICachedReport.IsCacheable
+	Get
+		Return True
+	End Get
+	Set
+	End Set
+	End Property
+
+	Public Overridable Property ShareDBLogonInfo() As Boolean Implements ICachedReport.ShareDBLogonInfo
+	Get
+		Return False
+	End Get
+	Set
+	End Set
+	End Property
+
+	''' <summary>
+	''' The timeout is fixed at the shared default; setting it has no effect.
+	''' </summary>
+	Public Overridable Property CacheTimeOut() As TimeSpan Implements ICachedReport.CacheTimeOut
+	Get
+		Return CachedReportConstants.DEFAULT_TIMEOUT
+	End Get
+	Set
+	End Set
+	End Property
+
+	Public Overridable Function CreateReport() As ReportDocument Implements ICachedReport.CreateReport
+		Dim rpt As infVentasProduccionagrupado = New infVentasProduccionagrupado
+		' A fresh report per call, given this wrapper's Site.
+		rpt.Site = Me.Site
+		Return rpt
+	End Function
+
+	''' <summary>
+	''' The request is ignored and Nothing is always returned as the key.
+	''' </summary>
+	Public Overridable Function GetCustomizedCacheKey(request As RequestContext) As String Implements ICachedReport.GetCustomizedCacheKey
+		Dim key As String = Nothing
+		Return key
+	End Function
+
+End Class
+End Namespace

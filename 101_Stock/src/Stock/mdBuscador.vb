@@ -1,0 +1,109 @@
+Namespace stock
+Module MdBuscador
+
+    ''' <summary>
+    ''' Shared result of the most recent lookup. Every call overwrites these fields, so callers
+    ''' should read them right after the call returns.
+    ''' </summary>
+    Public Campo_clave_tablas As String, Campo_numero_tablas As String
+    Public Campo_descripcion_tablas As String
+    Public Campo1_clave As String
+    Public Campo2_clave As String
+    Public Campo3_clave As String
+    Public Campo4_clave As String
+    ''' <summary>
+    ''' Opens the lookup dialog modally and copies the chosen record into the module fields. It
+    ''' differs from Buscar_Tabla only in having no starting search text.
+    ''' </summary>
+    Public Sub Buscar_Tabla_Ultimo(ByVal nombre_tabla As String, ByVal nombre_campo_descripcion As String, ByVal nombre_campo_codigo As String, ByVal nombre_campo_numcodigo As String, _
+                            Optional ByVal Titulo_Buscador As String = "", Optional ByVal sentencia_where As String = "", Optional ByVal group_by As String = "", Optional ByVal having As String = "", _
+                            Optional ByVal opCampo1 As String = "", Optional ByVal opCampo1Text As String = "", Optional ByVal opCampo2 As String = "", Optional ByVal opCampo2Text As String = "", Optional ByVal opCampo3 As String = "", Optional ByVal opCampo3Text As String = "", _
+                            Optional ByVal opCampo4 As String = "", Optional ByVal opCampo4Text As String = "")
+        Dim buscador As New BuscadoresGrilla
+        ' Assigning 0 to these String fields stores "0". A cancelled or closed dialog therefore
+        ' leaves "0" in every field, not the previous record.
+        Campo_clave_tablas = 0
+        Campo_numero_tablas = 0
+        Campo_descripcion_tablas = 0
+        Campo1_clave = 0 : Campo2_clave = 0 : Campo3_clave = 0 : Campo4_clave = 0
+        ' These are assigned before ShowDialog so they already name this table and its fields
+        ' while the dialog is open.
+        CodigoBus = nombre_campo_codigo
+        NumCodigoBus = nombre_campo_numcodigo
+        DescripcionBus = nombre_campo_descripcion
+        NombretablaBus = nombre_tabla
+        buscador.Titulo_Buscador = Titulo_Buscador
+        buscador.sentencia_where = sentencia_where
+        buscador.group_by = group_by
+        buscador.having = having
+        buscador.opCampo1 = opCampo1
+        buscador.opCampo2 = opCampo2
+        buscador.opCampo3 = opCampo3
+        buscador.opCampo4 = opCampo4
+        buscador.opCampo1Text = opCampo1Text
+        buscador.opCampo2Text = opCampo2Text
+        buscador.opCampo3Text = opCampo3Text
+        buscador.opCampo4Text = opCampo4Text
+        buscador.ShowDialog()
+        ' Results are copied only on OK; any other close keeps the "0" reset values.
+        If buscador.DialogResult = Windows.Forms.DialogResult.OK Then
+            Dim paramts As parametros = buscador.ResultadoBusqueda
+            Campo_clave_tablas = paramts.CodigoBuscar
+            Campo_numero_tablas = paramts.NumeroBuscar
+            Campo_descripcion_tablas = paramts.DescripcionBuscar
+            Campo1_clave = paramts.Campo1
+            Campo2_clave = paramts.Campo2
+            Campo3_clave = paramts.Campo3
+            Campo4_clave = paramts.Campo4
+        End If
+        ' A form shown with ShowDialog is not disposed when it closes, so it is released here.
+        buscador.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Same as Buscar_Tabla_Ultimo, plus PrimerasPalabras, which is passed to the dialog as its
+    ''' starting search text.
+    ''' </summary>
+    Public Sub Buscar_Tabla(ByVal nombre_tabla As String, ByVal nombre_campo_descripcion As String, ByVal nombre_campo_codigo As String, ByVal nombre_campo_numcodigo As String, _
+                            Optional ByVal Titulo_Buscador As String = "", Optional ByVal sentencia_where As String = "", Optional ByVal group_by As String = "", Optional ByVal having As String = "", _
+                            Optional ByVal opCampo1 As String = "", Optional ByVal opCampo1Text As String = "", Optional ByVal opCampo2 As String = "", Optional ByVal opCampo2Text As String = "", Optional ByVal opCampo3 As String = "", Optional ByVal opCampo3Text As String = "", _
+                            Optional ByVal opCampo4 As String = "", Optional ByVal opCampo4Text As String = "", Optional ByVal PrimerasPalabras As String = "")
+        Dim buscador As New BuscadoresGrilla
+        Campo_clave_tablas = 0
+        Campo_numero_tablas = 0
+        Campo_descripcion_tablas = 0
+        Campo1_clave = 0 : Campo2_clave = 0 : Campo3_clave = 0 : Campo4_clave = 0
+        CodigoBus = nombre_campo_codigo
+        NumCodigoBus = nombre_campo_numcodigo
+        DescripcionBus = nombre_campo_descripcion
+        NombretablaBus = nombre_tabla
+        buscador.Titulo_Buscador = Titulo_Buscador
+        buscador.sentencia_where = sentencia_where
+        buscador.group_by = group_by
+        buscador.having = having
+        buscador.opCampo1 = opCampo1
+        buscador.opCampo2 = opCampo2
+        buscador.opCampo3 = opCampo3
+        buscador.opCampo4 = opCampo4
+        buscador.opCampo1Text = opCampo1Text
+        buscador.opCampo2Text = opCampo2Text
+        buscador.opCampo3Text = opCampo3Text
+        buscador.opCampo4Text = opCampo4Text
+
+        buscador.PrimerasPalabras = PrimerasPalabras
+
+        buscador.ShowDialog()
+        If buscador.DialogResult = Windows.Forms.DialogResult.OK Then
+            Dim paramts As parametros = buscador.ResultadoBusqueda
+            Campo_clave_tablas = paramts.CodigoBuscar
+            Campo_numero_tablas = paramts.NumeroBuscar
+            Campo_descripcion_tablas = paramts.DescripcionBuscar
+            Campo1_clave = paramts.Campo1
+            Campo2_clave = paramts.Campo2
+            Campo3_clave = paramts.Campo3
+            Campo4_clave = paramts.Campo4
+        End If
+        buscador.Dispose()
+    End Sub
+End Module
+End Namespace

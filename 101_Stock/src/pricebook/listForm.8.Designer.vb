@@ -1,0 +1,6 @@
+Namespace pricebook
+Partial Class listForm
+    Inherits System.Windows.Forms.Form
+
+End Class
+End Namespace
