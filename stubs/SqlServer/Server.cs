@@ -2,7 +2,7 @@
 // Each database (Initial Catalog) is a SQLite file in the data folder; the schema's T-SQL files are
 // loaded into it at first use. Settings are arguments:
 //   --port N (14330)  --data DIR (data beside the exe)  --schema DIR (101_Stock/src/Database/Schema)
-//   --user NAME (sa)  --password TEXT (Stock.2024)  --database NAME (Stock)  --run FILE.sql (runs it, e.g. a seed)
+//   --user NAME (sa)  --password TEXT (Stock.2024)  --database NAME (Net)  --run FILE.sql (runs it, e.g. a seed)
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -16,7 +16,7 @@ namespace SqlServer
     sealed class Server
     {
         public static readonly string Name = Environment.MachineName;
-        public string User = "sa", Password = "Stock.2024", Database = "Stock", DataDir, SchemaDir;
+        public string User = "sa", Password = "Stock.2024", Database = "Net", DataDir, SchemaDir;
         public int Port = 14330;
         readonly Dictionary<string, Catalog> catalogs = new Dictionary<string, Catalog>(StringComparer.OrdinalIgnoreCase);
         int nextSpid = 51;
