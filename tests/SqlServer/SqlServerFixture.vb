@@ -1,0 +1,68 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports Xunit
+
+''' <summary>
+''' Starts the SQL Server stand-in (stubs/SqlServer) on a free port of this machine, with a new database
+''' in a temporary folder holding the schema and the seed (101_Stock/src/Database), for the tests that
+''' need a database, and stops it after them. It writes Total.xml and Total_Producto.xml beside the test
+''' assembly, so that the program's own data classes connect to it as they do beside the exe.
+''' Use: put the test class in &lt;Collection("SqlServer")&gt; and take a SqlServerFixture in its Sub New.
+''' </summary>
+Public Class SqlServerFixture
+    Implements IDisposable
+
+    Public ReadOnly ConnectionString As String
+    Private ReadOnly proceso As Process
+    Private ReadOnly carpeta As String
+
+    Public Sub New()
+        Dim libre As New TcpListener(IPAddress.Loopback, 0)
+        libre.Start()
+        Dim puerto = CType(libre.LocalEndpoint, IPEndPoint).Port
+        libre.Stop()
+        Dim salida = AppDomain.CurrentDomain.BaseDirectory
+        Dim raiz = salida
+        Do Until File.Exists(Path.Combine(raiz, "Stock.sln"))
+            raiz = Path.GetDirectoryName(raiz)
+        Loop
+        Dim exe = Directory.GetFiles(Path.Combine(raiz, "stubs", "SqlServer", "bin"), "SqlServer.exe", SearchOption.AllDirectories).
+            OrderByDescending(Function(f) File.GetLastWriteTimeUtc(f)).First()
+        carpeta = Path.Combine(Path.GetTempPath(), "sqlserver-" & Guid.NewGuid().ToString("N"))
+        Dim argumentos = $"--port {puerto} --data ""{carpeta}"" --run ""{Path.Combine(raiz, "101_Stock", "src", "Database", "seed.sql")}"""
+        Dim inicio = If(Type.GetType("Mono.Runtime") Is Nothing, New ProcessStartInfo(exe, argumentos), New ProcessStartInfo("mono", $"""{exe}"" {argumentos}"))
+        inicio.UseShellExecute = False
+        proceso = Process.Start(inicio)
+        ConnectionString = $"Data Source=localhost,{puerto};Initial Catalog=Net;User ID=sa;Password=Stock.2024"
+        Dim limite = DateTime.Now.AddSeconds(60)
+        Do
+            Try
+                Using c As New TcpClient("localhost", puerto)
+                End Using
+                Exit Do
+            Catch ex As SocketException When DateTime.Now < limite AndAlso Not proceso.HasExited
+                Threading.Thread.Sleep(200)
+            End Try
+        Loop
+        Dim xml = $"<?xml version=""1.0"" encoding=""utf-8""?><configuration><Usuario><add key=""Conect"" value=""{ConnectionString}""/></Usuario></configuration>"
+        File.WriteAllText(Path.Combine(salida, "Total.xml"), xml)
+        File.WriteAllText(Path.Combine(salida, "Total_Producto.xml"), xml)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        SqlClient.SqlConnection.ClearAllPools()
+        If Not proceso.HasExited Then proceso.Kill()
+        proceso.WaitForExit(10000)
+        Try
+            Directory.Delete(carpeta, True)
+        Catch ex As IOException
+        End Try
+    End Sub
+
+End Class
+
+<CollectionDefinition("SqlServer")>
+Public Class SqlServerCollection
+    Implements ICollectionFixture(Of SqlServerFixture)
+End Class
