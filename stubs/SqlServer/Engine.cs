@@ -219,7 +219,7 @@ namespace SqlServer
             throw Unsupported(s);
         }
 
-        static SqlError Unsupported(TSqlFragment f) => new SqlError(40000, $"The stand-in server does not support the statement {f.GetType().Name.Replace("Statement", "")} (line {f.StartLine}).");
+        static SqlError Unsupported(TSqlFragment f) => new SqlError(40000, $"The stand-in server does not support this T-SQL ({f.GetType().Name.Replace("Statement", "")}, line {f.StartLine}).");
 
         (SelectStatement sel, List<object[]> rows, int pos) Cursor(CursorId id)
         {
@@ -532,6 +532,26 @@ namespace SqlServer
             name = name.Split('.').Last().Trim('[', ']');
             lock (cat) if (cat.Procs.ContainsKey(name)) return true;
             return Table(name) != null;
+        }
+
+        public static long ObjectId(string name)
+        {
+            uint h = 2166136261;
+            foreach (char ch in name.Split('.').Last().Trim('[', ']').ToUpperInvariant()) h = (h ^ ch) * 16777619;
+            return h & 0x7FFFFFFF;
+        }
+
+        public long ObjectProperty(long id, string prop)
+        {
+            using (var c = db.CreateCommand())
+            {
+                c.CommandText = "SELECT name, type FROM sqlite_master WHERE type IN ('table', 'view')";
+                using (var r = c.ExecuteReader())
+                    while (r.Read())
+                        if (ObjectId(r.GetString(0)) == id)
+                            return prop.Equals("IsUserTable", StringComparison.OrdinalIgnoreCase) && r.GetString(1) == "table" || prop.Equals("IsView", StringComparison.OrdinalIgnoreCase) && r.GetString(1) == "view" ? 1 : 0;
+            }
+            lock (cat) return prop.Equals("IsProcedure", StringComparison.OrdinalIgnoreCase) && cat.Procs.Keys.Any(k => ObjectId(k) == id) ? 1 : 0;
         }
 
         string Columns(TableDefinition def, TableInfo ti)

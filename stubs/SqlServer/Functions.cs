@@ -109,7 +109,8 @@ namespace SqlServer
                 try { Conv.ParseDate(s); return 1L; } catch (SqlError) { return 0L; }
             });
             db.CreateFunction("tsql_newid", () => Guid.NewGuid().ToString().ToUpperInvariant());
-            db.CreateFunction("tsql_object_id", (object n) => S(n) is string s && eng.ObjectExists(s) ? (object)(long)(s.ToUpperInvariant().GetHashCode() & 0x7FFFFFFF) : null);
+            db.CreateFunction("tsql_object_id", (object n) => S(n) is string s && eng.ObjectExists(s) ? (object)Engine.ObjectId(s) : null);
+            db.CreateFunction("tsql_objectproperty", (object id, string p) => N(id) == null ? null : (object)eng.ObjectProperty(Convert.ToInt64(id), p));
             db.CreateFunction("tsql_add", (object a, object b) => Try<object>(() =>
             {
                 a = N(a); b = N(b);

@@ -169,9 +169,20 @@ namespace SqlServer
             }));
         }
 
+        // The catalog views and tables of SQL Server that the program reads.
+        static readonly Dictionary<string, (string sql, string[] cols)> SystemViews = new Dictionary<string, (string, string[])>(StringComparer.OrdinalIgnoreCase)
+        {
+            ["VIEWS"] = ("SELECT name AS c0, 'dbo' AS c1, 'V' AS c2 FROM sqlite_master WHERE type = 'view'", new[] { "TABLE_NAME", "TABLE_SCHEMA", "TABLE_TYPE" }),
+            ["TABLES"] = ("SELECT name AS c0, 'dbo' AS c1, CASE type WHEN 'view' THEN 'VIEW' ELSE 'BASE TABLE' END AS c2 FROM sqlite_master WHERE type IN ('table', 'view') AND name NOT LIKE 'sqlite%' AND name <> '_procs'", new[] { "TABLE_NAME", "TABLE_SCHEMA", "TABLE_TYPE" }),
+            ["SYSOBJECTS"] = ("SELECT tsql_object_id(name) AS c0, name AS c1, CASE type WHEN 'view' THEN 'V' ELSE 'U' END AS c2 FROM sqlite_master WHERE type IN ('table', 'view') AND name NOT LIKE 'sqlite%' AND name <> '_procs'", new[] { "id", "name", "xtype" }),
+            ["SPT_VALUES"] = ("WITH RECURSIVE n(i) AS (SELECT 0 UNION ALL SELECT i + 1 FROM n WHERE i < 2047) SELECT i AS c0, 'P' AS c1, NULL AS c2 FROM n", new[] { "number", "type", "name" }),
+        };
+
         public Src TableSource(SchemaObjectName n, string alias)
         {
             string name = n.BaseIdentifier.Value;
+            if (SystemViews.TryGetValue(name, out var sv) && (n.SchemaIdentifier != null || name.Equals("sysobjects", StringComparison.OrdinalIgnoreCase)))
+                return new Src(alias ?? name, sv.cols.Select(c => new Col(c, c == "id" || c == "number" ? ST.Int : new ST(K.Str, 128))).ToList(), sv.cols.Select((c, i) => "c" + i).ToList());
             if (n.SchemaIdentifier == null && ctes.TryGetValue(name, out var cte)) return new Src(alias ?? name, cte.Cols, cte.SqlNames) { };
             var ti = eng.Table(name);
             if (ti == null) throw new SqlError(208, $"Invalid object name '{string.Join(".", n.Identifiers.Select(i => i.Value))}'.");
@@ -187,6 +198,8 @@ namespace SqlServer
                         var src = TableSource(n.SchemaObject, n.Alias?.Value);
                         sc.Srcs.Add(src);
                         string name = n.SchemaObject.BaseIdentifier.Value;
+                        if (src.SqlNames.Count > 0 && src.SqlNames[0] == "c0" && SystemViews.TryGetValue(name, out var sv))
+                            return "(" + sv.sql + ") AS " + Q(src.Alias);
                         return (ctes.ContainsKey(name) ? Q(name) : eng.SqlTableName(name)) + " AS " + Q(src.Alias);
                     }
                 case VariableTableReference v:
@@ -447,7 +460,7 @@ namespace SqlServer
             (string sql, ST t) P(int i) => E(ps[i], sc);
             string Part(int i)
             {
-                string p = ps[i] is ColumnReferenceExpression c ? c.MultiPartIdentifier.Identifiers.Last().Value.ToLowerInvariant() : null;
+                string p = (ps[i] is ColumnReferenceExpression c ? c.MultiPartIdentifier.Identifiers.Last().Value : (ps[i] as IdentifierLiteral)?.Value)?.ToLowerInvariant();
                 if (p == null || !DateParts.Contains(p)) throw new SqlError(155, $"'{p}' is not a recognized {name.ToLowerInvariant()} option.");
                 return Lit(p);
             }
@@ -493,6 +506,7 @@ namespace SqlServer
                 case "DB_NAME": return (Lit(eng.Database), new ST(K.Str, 128));
                 case "HOST_NAME": case "SUSER_SNAME": case "USER_NAME": case "APP_NAME": return (Lit(name == "HOST_NAME" ? Environment.MachineName : "dbo"), new ST(K.Str, 128));
                 case "OBJECT_ID": return ("tsql_object_id(" + Str(P(0)) + ")", ST.Int);
+                case "OBJECTPROPERTY": return ("tsql_objectproperty(" + P(0).sql + ", " + Str(P(1)) + ")", ST.Int);
                 case "COUNT": return (ps.Count == 1 && ps[0] is ColumnReferenceExpression w && w.ColumnType == ColumnType.Wildcard ? "count(*)" : "count(" + distinct + P(0).sql + ")", ST.Int);
                 case "COUNT_BIG": return ("count(" + distinct + P(0).sql + ")", ST.BigInt);
                 case "SUM": case "AVG":
