@@ -35,7 +35,7 @@ namespace SqlServer
         Dictionary<string, Var> vars = new Dictionary<string, Var>(StringComparer.OrdinalIgnoreCase);
         readonly Dictionary<string, (SelectStatement sel, List<object[]> rows, int pos)> cursors = new Dictionary<string, (SelectStatement, List<object[]>, int)>(StringComparer.OrdinalIgnoreCase);
         readonly Dictionary<string, TableInfo> tableVars = new Dictionary<string, TableInfo>(StringComparer.OrdinalIgnoreCase);
-        int tranCount, retVal, fetchStatus = -1; long tranId, rowCount; bool noCount;
+        int tranCount, fetchStatus = -1; object retVal; long tranId, rowCount; bool noCount;
         public string Database => cat.Name;
 
         public Engine(Server srv, string database, int id)
@@ -64,12 +64,12 @@ namespace SqlServer
         {
             var frame = new Dictionary<string, Var>(StringComparer.OrdinalIgnoreCase);
             foreach (var p in pars ?? new List<(string, ST, object)>()) frame[p.name] = new Var { T = p.type, V = Conv.To(p.value, p.type) };
-            var saved = vars; vars = frame; retVal = 0;
+            var saved = vars; vars = frame; retVal = 0L;
             try
             {
                 foreach (var batch in Parse(sql).Batches)
                     foreach (var st in batch.Statements)
-                        if (Run(st) == Flow.Return) return retVal;
+                        if (Run(st) == Flow.Return) return Status();
                 return 0;
             }
             finally { vars = saved; }
@@ -100,9 +100,37 @@ namespace SqlServer
                 else throw new SqlError(201, $"Procedure or function '{name}' expects parameter '{p.VariableName.Value}', which was not supplied.");
                 frame[p.VariableName.Value] = new Var { T = t, V = Conv.To(v, t) };
             }
-            var saved = vars; vars = frame; retVal = 0;
-            try { foreach (var st in proc.StatementList.Statements) if (Run(st) == Flow.Return) break; return retVal; }
+            var saved = vars; vars = frame; retVal = 0L;
+            try { foreach (var st in proc.StatementList.Statements) if (Run(st) == Flow.Return) break; return Status(); }
             finally { vars = saved; }
+        }
+
+        int Status() => (int)(long)Conv.To(retVal ?? 0L, ST.Int);
+
+        // A scalar function of the database (CREATE FUNCTION ... RETURNS type), called from a query.
+        public FunctionStatementBody Function(string name)
+        {
+            string text;
+            lock (cat) cat.Procs.TryGetValue(name, out text);
+            return text == null ? null : Parse(text).Batches.SelectMany(b => b.Statements).OfType<FunctionStatementBody>().FirstOrDefault(f => f.ReturnType is ScalarFunctionReturnType);
+        }
+
+        public object CallFunction(string name, object[] args)
+        {
+            var fn = Function(name) ?? throw new SqlError(4121, $"Cannot find either column \"dbo\" or the user-defined function or aggregate \"dbo.{name}\", or the name is ambiguous.");
+            var frame = new Dictionary<string, Var>(StringComparer.OrdinalIgnoreCase);
+            for (int i = 0; i < fn.Parameters.Count; i++)
+            {
+                var t = Translator.TypeOf(fn.Parameters[i].DataType);
+                frame[fn.Parameters[i].VariableName.Value] = new Var { T = t, V = Conv.To(i < args.Length ? args[i] : null, t) };
+            }
+            var saved = vars; var savedRet = retVal; int results = Results.Count; vars = frame; retVal = null;
+            try
+            {
+                foreach (var st in fn.StatementList.Statements) if (Run(st) == Flow.Return) break;
+                return Conv.To(retVal, Translator.TypeOf(((ScalarFunctionReturnType)fn.ReturnType).DataType));
+            }
+            finally { vars = saved; retVal = savedRet; Results.RemoveRange(results, Results.Count - results); }
         }
 
         // ---- statements ----
@@ -127,7 +155,7 @@ namespace SqlServer
                     return Flow.Normal;
                 case BreakStatement _: return Flow.Break;
                 case ContinueStatement _: return Flow.Continue;
-                case ReturnStatement r: retVal = r.Expression == null ? 0 : (int)(long)Conv.To(Eval(r.Expression).v, ST.Int); return Flow.Return;
+                case ReturnStatement r: retVal = r.Expression == null ? 0L : Eval(r.Expression).v; return Flow.Return;
                 case DeclareVariableStatement d:
                     foreach (var e in d.Declarations)
                     {
@@ -185,6 +213,19 @@ namespace SqlServer
                         return Flow.Normal;
                     }
                 case CreateTableStatement ct: CreateTable(ct); return Flow.Normal;
+                case AlterTableAddTableElementStatement at:
+                    {
+                        var name = at.SchemaObjectName.BaseIdentifier.Value;
+                        var have = Table(name) ?? throw new SqlError(4902, $"Cannot find the object \"{name}\" because it does not exist or you do not have permissions.");
+                        var add = new TableInfo { Name = name };
+                        Columns(at.Definition, add);
+                        foreach (var c in add.Cols.Where(c => !have.Cols.Any(h => h.Name.Equals(c.Name, StringComparison.OrdinalIgnoreCase))))
+                        {
+                            Exec("ALTER TABLE " + Q(name) + " ADD COLUMN " + Q(c.Name) + " " + Affinity(c.T));
+                            lock (cat) have.Cols.Add(c);
+                        }
+                        return Flow.Normal;
+                    }
                 case CreateViewStatement cv: CreateView(cv.SchemaObjectName.BaseIdentifier.Value, cv.SelectStatement, cv.Columns); return Flow.Normal;
                 case DropViewStatement dv:
                     foreach (var o in dv.Objects)
@@ -197,9 +238,9 @@ namespace SqlServer
                         lock (cat) cat.Tables.Remove(n);
                     }
                     return Flow.Normal;
-                case ProcedureStatementBody pb:
+                case ProcedureStatementBody _: case FunctionStatementBody _:
                     {
-                        var name = pb.ProcedureReference.Name.BaseIdentifier.Value;
+                        var name = s is ProcedureStatementBody pb ? pb.ProcedureReference.Name.BaseIdentifier.Value : ((FunctionStatementBody)s).Name.BaseIdentifier.Value;
                         string text = string.Concat(s.ScriptTokenStream.Skip(s.FirstTokenIndex).Take(s.LastTokenIndex - s.FirstTokenIndex + 1).Select(t => t.Text));
                         lock (cat)
                         {
@@ -476,7 +517,7 @@ namespace SqlServer
                 status = CallProcedure(pr.ProcedureReference.ProcedureReference.Name.BaseIdentifier.Value, args);
             }
             else throw Unsupported(ex);
-            if (spec.Variable != null) Var(spec.Variable.Name).V = (long)status;
+            if (spec.Variable != null) { var v = Var(spec.Variable.Name); v.V = Conv.To((long)status, v.T); }
         }
 
         // ---- transactions ----

@@ -3,6 +3,7 @@
 using System;
 using System.Collections.Concurrent;
 using System.Globalization;
+using System.Linq;
 using System.Text;
 using System.Text.RegularExpressions;
 using Microsoft.Data.Sqlite;
@@ -111,6 +112,7 @@ namespace SqlServer
             db.CreateFunction("tsql_newid", () => Guid.NewGuid().ToString().ToUpperInvariant());
             db.CreateFunction("tsql_object_id", (object n) => S(n) is string s && eng.ObjectExists(s) ? (object)Engine.ObjectId(s) : null);
             db.CreateFunction("tsql_objectproperty", (object id, string p) => N(id) == null ? null : (object)eng.ObjectProperty(Convert.ToInt64(id), p));
+            db.CreateFunction("tsql_udf", (object[] a) => Try(() => eng.CallFunction((string)a[0], a.Skip(1).Select(N).ToArray())));
             db.CreateFunction("tsql_add", (object a, object b) => Try<object>(() =>
             {
                 a = N(a); b = N(b);

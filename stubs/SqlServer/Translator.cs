@@ -454,6 +454,10 @@ namespace SqlServer
         (string, ST) Function(FunctionCall f, Scope sc)
         {
             string name = f.FunctionName.Value.ToUpperInvariant();
+            var udf = eng.Function(f.FunctionName.Value);
+            if (udf != null)
+                return ("tsql_udf(" + string.Join(", ", new[] { Lit(f.FunctionName.Value) }.Concat(f.Parameters.Select(p => E(p, sc).sql))) + ")",
+                    TypeOf(((ScalarFunctionReturnType)udf.ReturnType).DataType));
             if (f.CallTarget != null)
                 throw new SqlError(4121, $"Cannot find either column \"dbo\" or the user-defined function or aggregate \"dbo.{f.FunctionName.Value}\", or the name is ambiguous.");
             var ps = f.Parameters;
