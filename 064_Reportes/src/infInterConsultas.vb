@@ -144,7 +144,7 @@ Public Class CachedinfInterConsultas
     ''' <summary>
     ''' Always returns Nothing. The request is never read, so no request-specific key is added.
     ''' </summary>
-    Public Overridable Function GetCustomizedCacheKey(ByVal request As CrystalDecisions.Shared.RequestContext) As String
+    Public Overridable Function GetCustomizedCacheKey(ByVal request As CrystalDecisions.Shared.RequestContext) As String Implements CrystalDecisions.ReportSource.ICachedReport.GetCustomizedCacheKey
         Dim key As String
         key = Nothing
         Return key

@@ -190,7 +190,7 @@ Public Class CachedinfListaCostosVariables
     ''' <summary>
     ''' Always returns Nothing. The request argument is not used to vary the key.
     ''' </summary>
-    Public Overridable Function GetCustomizedCacheKey(ByVal request As CrystalDecisions.Shared.RequestContext) As String
+    Public Overridable Function GetCustomizedCacheKey(ByVal request As CrystalDecisions.Shared.RequestContext) As String Implements CrystalDecisions.ReportSource.ICachedReport.GetCustomizedCacheKey
         Dim key As String
         key = Nothing
         Return key

@@ -139,7 +139,7 @@ Public Class CachedinfMedico
     ''' <summary>
     ''' Always returns Nothing, and the request is not read.
     ''' </summary>
-    Public Overridable Function GetCustomizedCacheKey(ByVal request As CrystalDecisions.Shared.RequestContext) As String
+    Public Overridable Function GetCustomizedCacheKey(ByVal request As CrystalDecisions.Shared.RequestContext) As String Implements CrystalDecisions.ReportSource.ICachedReport.GetCustomizedCacheKey
         Dim key As String
         key = Nothing
         Return key

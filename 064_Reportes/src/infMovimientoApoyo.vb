@@ -189,7 +189,7 @@ Public Class CachedinfMovimientoApoyo
     ''' <summary>
     ''' Always returns Nothing. The request does not influence the key.
     ''' </summary>
-    Public Overridable Function GetCustomizedCacheKey(ByVal request As CrystalDecisions.Shared.RequestContext) As String
+    Public Overridable Function GetCustomizedCacheKey(ByVal request As CrystalDecisions.Shared.RequestContext) As String Implements CrystalDecisions.ReportSource.ICachedReport.GetCustomizedCacheKey
         Dim key As String
         key = Nothing
         Return key

@@ -224,7 +224,7 @@ Public Class CachedinfMovimientoTransaccion
     ''' Always returns Nothing. The request argument is ignored, so no request-specific key is
     ''' produced.
     ''' </summary>
-    Public Overridable Function GetCustomizedCacheKey(ByVal request As CrystalDecisions.Shared.RequestContext) As String
+    Public Overridable Function GetCustomizedCacheKey(ByVal request As CrystalDecisions.Shared.RequestContext) As String Implements CrystalDecisions.ReportSource.ICachedReport.GetCustomizedCacheKey
         Dim key As String
         key = Nothing
         Return key
