@@ -1,0 +1,230 @@
+Imports System.Data.SqlClient
+Imports System.Globalization
+
+''' <summary>
+''' The lookups and numbering helpers that every data class shares. Descripcion_Tabla,
+''' Validar_Tabla, Maximo and the audit inserts come from Necesarios. The members here follow the
+''' same pattern: column, table and condition texts go into the SQL, values are bound as
+''' parameters, and each call opens and closes its own connection outside the caller's transaction.
+''' </summary>
+Public Class Funcion
+    Inherits Necesarios
+
+    ''' <summary>
+    ''' Some callers pass a sixth argument, True or an empty string. The lookup is the same.
+    ''' </summary>
+    Public Overloads Function Descripcion_Tabla(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal variable_ingresada As String, ByVal codigo_empresa As Long, ByVal opcion As Object) As String
+        Return Descripcion_Tabla(nombre_campo, nombre_tabla, campo_buscado, variable_ingresada, codigo_empresa)
+    End Function
+
+    Public Overloads Function Validar_Tabla(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal variable_ingresada As String, ByVal codigo_empresa As String, ByVal opcion As Object) As Long
+        Return Validar_Tabla(nombre_campo, nombre_tabla, campo_buscado, variable_ingresada, codigo_empresa)
+    End Function
+
+    ''' <summary>
+    ''' The highest value of the column plus one, read on the caller's connection before it starts
+    ''' its transaction. An empty table gives 0, which the callers turn into 1.
+    ''' </summary>
+    Public Function MaximoMas1(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal conexion As SqlConnection) As Long
+        Dim valor As Object = New SqlCommand("SELECT MAX(" & nombre_campo & ") + 1 AS MAXIMO FROM " & nombre_tabla, conexion).ExecuteScalar()
+        If valor Is Nothing OrElse IsDBNull(valor) Then Return 0
+        Return CLng(valor)
+    End Function
+
+    ''' <summary>
+    ''' Like Validar_Tabla, without the company filter.
+    ''' </summary>
+    Public Function Validar_Tabla_Sin_Empresa(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal variable_ingresada As String) As Long
+        Dim valor As Object = Consultar("SELECT MAX(" & nombre_campo & ") AS MAXIMO FROM " & nombre_tabla & " WHERE " & campo_buscado & " = @VALOR", If(variable_ingresada, ""))
+        If IsDBNull(valor) OrElse valor Is Nothing Then Return 0
+        Return CLng(valor)
+    End Function
+
+    ''' <summary>
+    ''' The numeric value of the column for the searched value, without the company filter; no row
+    ''' or NULL gives 0.
+    ''' </summary>
+    Public Function Descripcion_Tabla_Decimal(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal variable_ingresada As String) As Decimal
+        Dim valor As Object = Consultar("SELECT " & nombre_campo & " AS DESCRIPCION FROM " & nombre_tabla & " WHERE " & campo_buscado & " = @VALOR", If(variable_ingresada, ""))
+        If IsDBNull(valor) OrElse valor Is Nothing Then Return 0
+        Return CDec(valor)
+    End Function
+
+    ''' <summary>
+    ''' An amount of the company's row for the searched value; no row or NULL gives 0.
+    ''' </summary>
+    Public Function TraeImporte(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal variable_ingresada As String, ByVal codigo_empresa As String) As Decimal
+        Dim valor As Object = Consultar("SELECT " & nombre_campo & " AS IMPORTE FROM " & nombre_tabla & " WHERE " & campo_buscado & " = @VALOR AND CODEMPRESA = @EMPRESA", If(variable_ingresada, ""), If(codigo_empresa, ""))
+        If IsDBNull(valor) OrElse valor Is Nothing Then Return 0
+        Return CDec(valor)
+    End Function
+
+    ''' <summary>
+    ''' True when a row matches the condition. The condition ends in "CODEMPRESA = ", and the
+    ''' company is bound right after it.
+    ''' </summary>
+    Public Function Validar_NumCodigo(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal condicion As String, ByVal codigo_empresa As String) As Boolean
+        Return CLng(Consultar("SELECT COUNT(" & nombre_campo & ") FROM " & nombre_tabla & " WHERE " & condicion & " @EMPRESA", Nothing, If(codigo_empresa, ""))) > 0
+    End Function
+
+    ''' <summary>
+    ''' The first column of the first row, Nothing when there is no row.
+    ''' </summary>
+    Public Function ExecuteScalar(ByVal consulta As String) As Object
+        Return Consultar(consulta, Nothing)
+    End Function
+
+    Public Function EjecutarConsultaRapida2_0(ByVal consulta As String) As Object
+        Return ExecuteScalar(consulta)
+    End Function
+
+    ''' <summary>
+    ''' Runs the statement and returns the number of rows it touched.
+    ''' </summary>
+    Public Function ExecuteNonQuery(ByVal consulta As String) As Integer
+        Dim aux As New BD.ABD
+        Dim conn = aux.Abrir()
+        Try
+            Return New SqlCommand(consulta, conn).ExecuteNonQuery()
+        Finally
+            aux.Cerrar(conn)
+        End Try
+    End Function
+
+    Public Function EjecutarConsultaRapida(ByVal consulta As String) As Integer
+        Return ExecuteNonQuery(consulta)
+    End Function
+
+    Public Function Generar_dt(ByVal consulta As String) As DataTable
+        Dim aux As New BD.ABD
+        Dim conn = aux.Abrir()
+        Try
+            Dim dt As New DataTable
+            Dim da As New SqlDataAdapter(consulta, conn)
+            da.Fill(dt)
+            Return dt
+        Finally
+            aux.Cerrar(conn)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The rates of a currency on a date, in table "Table": MONEDA1 and MONEDA2 of the company's
+    ''' configuration, then Cotizacion1Venta/Compra and Cotizacion2Venta/Compra, the value of one
+    ''' unit of the currency in MONEDA1 and in MONEDA2, from the COTIZACION rows of that date
+    ''' (FACTORVENTA for sales, FACTORCOBRO for purchases). The rates are text in the es-PY form
+    ''' "6.950,00" that the callers convert. No rate for the date gives an empty table.
+    ''' </summary>
+    Public Function Moneda_Cotizacion(ByVal codigo_empresa As Long, ByVal codigo_moneda As Long, ByVal fecha As String) As DataSet
+        Dim aux As New BD.ABD
+        Dim conn = aux.Abrir()
+        Dim ds As New DataSet
+        Try
+            Dim cmd As New SqlCommand("SELECT C.MONEDA1, C.MONEDA2, X.CODMONEDA, " &
+                "CAST(X.FACTORVENTA AS NUMERIC(28,10)) / M1.FACTORVENTA AS Cotizacion1Venta, CAST(X.FACTORCOBRO AS NUMERIC(28,10)) / M1.FACTORCOBRO AS Cotizacion1Compra, " &
+                "CAST(X.FACTORVENTA AS NUMERIC(28,10)) / M2.FACTORVENTA AS Cotizacion2Venta, CAST(X.FACTORCOBRO AS NUMERIC(28,10)) / M2.FACTORCOBRO AS Cotizacion2Compra " &
+                "FROM CONFIGURACION C " &
+                "INNER JOIN COTIZACION X ON X.CODEMPRESA = C.CODEMPRESA AND X.CODMONEDA = @MONEDA AND X.FECHAMOVIMIENTO = @FECHA " &
+                "INNER JOIN COTIZACION M1 ON M1.CODEMPRESA = C.CODEMPRESA AND M1.CODMONEDA = C.MONEDA1 AND M1.FECHAMOVIMIENTO = @FECHA " &
+                "INNER JOIN COTIZACION M2 ON M2.CODEMPRESA = C.CODEMPRESA AND M2.CODMONEDA = C.MONEDA2 AND M2.FECHAMOVIMIENTO = @FECHA " &
+                "WHERE C.CODEMPRESA = @EMPRESA", conn)
+            cmd.Parameters.AddWithValue("@MONEDA", codigo_moneda)
+            cmd.Parameters.AddWithValue("@FECHA", If(fecha, ""))
+            cmd.Parameters.AddWithValue("@EMPRESA", codigo_empresa)
+            Dim leido As New DataTable
+            Dim da As New SqlDataAdapter(cmd)
+            da.Fill(leido)
+            Dim tabla As DataTable = leido.Clone()
+            tabla.TableName = "Table"
+            For Each nombre As String In New String() {"Cotizacion1Venta", "Cotizacion1Compra", "Cotizacion2Venta", "Cotizacion2Compra"}
+                tabla.Columns(nombre).DataType = GetType(String)
+            Next
+            Dim paraguay As New CultureInfo("es-PY")
+            For Each fila As DataRow In leido.Rows
+                Dim nueva As DataRow = tabla.NewRow()
+                For Each columna As DataColumn In leido.Columns
+                    If tabla.Columns(columna.ColumnName).DataType Is GetType(String) AndAlso Not IsDBNull(fila(columna)) Then
+                        nueva(columna.ColumnName) = CDec(fila(columna)).ToString("#,##0.00########", paraguay)
+                    Else
+                        nueva(columna.ColumnName) = fila(columna)
+                    End If
+                Next
+                tabla.Rows.Add(nueva)
+            Next
+            ds.Tables.Add(tabla)
+        Finally
+            aux.Cerrar(conn)
+        End Try
+        Return ds
+    End Function
+
+    ''' <summary>
+    ''' How many hen production batches the branch holds; callers treat 1 or more as a production
+    ''' branch.
+    ''' </summary>
+    Public Function Es_sucursalProduccion(ByVal codigo_sucursal As Long, ByVal codigo_empresa As Long) As Long
+        Return CLng(Consultar("SELECT COUNT(*) FROM PRODUCCIONGALLINA WHERE CODSUCURSAL = @VALOR AND CODEMPRESA = @EMPRESA", codigo_sucursal, codigo_empresa))
+    End Function
+
+    ''' <summary>
+    ''' True when a row of the company already holds the priority (the column equals 1).
+    ''' </summary>
+    Public Function ExistePrioridad(ByVal nombre_tabla As String, ByVal campo_codigo As String, ByVal codigo_empresa As Long, ByVal campo_empresa As String, ByVal campo_prioridad As String) As Boolean
+        Return CLng(Consultar("SELECT COUNT(" & campo_codigo & ") FROM " & nombre_tabla & " WHERE " & campo_empresa & " = @EMPRESA AND " & campo_prioridad & " = 1", Nothing, codigo_empresa)) > 0
+    End Function
+
+    ''' <summary>
+    ''' Sets the priority column of the company's rows that hold another value to the given one,
+    ''' stamping the user and the date, so that one row alone keeps the priority.
+    ''' </summary>
+    Public Sub EstablerPrioridad(ByVal nombre_tabla As String, ByVal codigo_usuario As Long, ByVal codigo_empresa As Long, ByVal campo_usuario As String, ByVal campo_fecha As String, ByVal campo_empresa As String, ByVal campo_prioridad As String, ByVal valor As Integer)
+        Dim aux As New BD.ABD
+        Dim conn = aux.Abrir()
+        Try
+            Dim cmd As New SqlCommand("UPDATE " & nombre_tabla & " SET " & campo_prioridad & " = @VALOR, " & campo_usuario & " = @USUARIO, " & campo_fecha & " = GETDATE() WHERE " & campo_empresa & " = @EMPRESA AND " & campo_prioridad & " <> @VALOR", conn)
+            cmd.Parameters.AddWithValue("@VALOR", valor)
+            cmd.Parameters.AddWithValue("@USUARIO", codigo_usuario)
+            cmd.Parameters.AddWithValue("@EMPRESA", codigo_empresa)
+            cmd.ExecuteNonQuery()
+        Finally
+            aux.Cerrar(conn)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The Spanish name of the month, "Enero" for 1.
+    ''' </summary>
+    Public Function textomes(ByVal mes As Integer) As String
+        Return StrConv(New CultureInfo("es-PY").DateTimeFormat.GetMonthName(mes), VbStrConv.ProperCase)
+    End Function
+
+    ''' <summary>
+    ''' Runs a one-value query on its own connection with @VALOR and @EMPRESA bound when given.
+    ''' </summary>
+    Private Function Consultar(ByVal consulta As String, ByVal valor As Object, Optional ByVal empresa As Object = Nothing) As Object
+        Dim aux As New BD.ABD
+        Dim conn = aux.Abrir()
+        Try
+            Dim cmd As New SqlCommand(consulta, conn)
+            If valor IsNot Nothing Then cmd.Parameters.AddWithValue("@VALOR", valor)
+            If empresa IsNot Nothing Then cmd.Parameters.AddWithValue("@EMPRESA", empresa)
+            Return cmd.ExecuteScalar()
+        Finally
+            aux.Cerrar(conn)
+        End Try
+    End Function
+
+End Class
+
+''' <summary>
+''' The numbering helper under the name that some data classes give it.
+''' </summary>
+Public Class numerador
+    Inherits Funcion
+End Class
+
+''' <summary>
+''' The search helper that Inventario_Cierre declares; it calls none of its members.
+''' </summary>
+Public Class Busq
+End Class
