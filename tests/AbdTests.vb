@@ -1,6 +1,8 @@
 Imports System.IO
 Imports Xunit
 
+' In the SqlServer collection so that its change of Total.xml never runs beside the tests that read it.
+<Collection("SqlServer")>
 Public Class AbdTests
 
     <Fact>

@@ -25,4 +25,36 @@ Public Class Cadenas
         Return Trim(cadena)
     End Function
 
+    ''' <summary>
+    ''' largo characters from position inicio, counting from 1.
+    ''' </summary>
+    Public Shared Function Extrae(ByVal cadena As String, ByVal inicio As Integer, ByVal largo As Integer) As String
+        Return Mid(If(cadena, ""), inicio, largo)
+    End Function
+
+    ''' <summary>
+    ''' The text repeated veces times; none when veces is 0 or less.
+    ''' </summary>
+    Public Shared Function Replicate(ByVal cadena As String, ByVal veces As Integer) As String
+        Dim resultado As New Text.StringBuilder
+        For i As Integer = 1 To veces
+            resultado.Append(cadena)
+        Next
+        Return resultado.ToString()
+    End Function
+
+    ''' <summary>
+    ''' The last largo characters.
+    ''' </summary>
+    Public Shared Function Derecha(ByVal cadena As String, ByVal largo As Integer) As String
+        Return Right(cadena, largo)
+    End Function
+
+    ''' <summary>
+    ''' True when cadena holds buscado.
+    ''' </summary>
+    Public Shared Function Contiene(ByVal buscado As String, ByVal cadena As String) As Boolean
+        Return InStr(cadena, buscado) > 0
+    End Function
+
 End Class

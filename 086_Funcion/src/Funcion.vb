@@ -7,7 +7,7 @@ Imports System.Globalization
 ''' same pattern: column, table and condition texts go into the SQL, values are bound as
 ''' parameters, and each call opens and closes its own connection outside the caller's transaction.
 ''' </summary>
-Public Class Funcion
+Partial Public Class Funcion
     Inherits Necesarios
 
     ''' <summary>
@@ -196,6 +196,26 @@ Public Class Funcion
     ''' </summary>
     Public Function textomes(ByVal mes As Integer) As String
         Return StrConv(New CultureInfo("es-PY").DateTimeFormat.GetMonthName(mes), VbStrConv.ProperCase)
+    End Function
+
+    ''' <summary>
+    ''' Runs a query on its own connection with the given name and value pairs bound.
+    ''' </summary>
+    Private Function Tabla_Parametros(ByVal consulta As String, ByVal ParamArray parametros() As Object) As DataTable
+        Dim aux As New BD.ABD
+        Dim conn = aux.Abrir()
+        Try
+            Dim cmd As New SqlCommand(consulta, conn)
+            For i As Integer = 0 To parametros.Length - 2 Step 2
+                cmd.Parameters.AddWithValue(CStr(parametros(i)), parametros(i + 1))
+            Next
+            Dim dt As New DataTable
+            Dim da As New SqlDataAdapter(cmd)
+            da.Fill(dt)
+            Return dt
+        Finally
+            aux.Cerrar(conn)
+        End Try
     End Function
 
     ''' <summary>
