@@ -9,7 +9,6 @@ Imports System.Drawing
 Imports System.Drawing.Design
 Imports TextConta
 Imports BD.BD
-Imports ColorPickerEB48.ColorPicker
 Imports SentPresupuestoVenta.sentAutorizacionPresupuesto
 Imports System.Windows.Forms
 Imports MetroFramework.Controls

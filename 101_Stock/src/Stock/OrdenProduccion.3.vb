@@ -111,7 +111,7 @@ Partial Public Class OrdenProduccion
             If Me.TxtMoneda3.Text = "" Then
                 aux = 1
                 TxtMoneda3.Text = aux
-                TxtMoneda3.TextoSQL() = TxtMoneda3.Text
+                TxtMoneda3.TextoSQL(TxtMoneda3.Text)
             End If
         End If
         ' While estadoDetalle is 0, the same barcode cannot be added twice.
@@ -138,7 +138,7 @@ Partial Public Class OrdenProduccion
         ' currency.
         For j As Integer = 0 To detalleform.Rows.Count - 1
             cantidad = (detalleform.Rows(j).Item("CANTIDAD"))
-            TxtMoneda6.TextoSQL = cantidad
+            TxtMoneda6.TextoSQL(cantidad)
             TxtMoneda7.Text = detalleform.Rows(j).Item("COSTOPP")
             MonedaCotizacion(Val(detalleform.Rows(j).Item("CODMONEDA")))
             If Val(TextBox8.Tag) <> Val(Val(detalleform.Rows(j).Item("CODMONEDA"))) Then
@@ -158,11 +158,11 @@ Partial Public Class OrdenProduccion
         ' TxtMoneda4 holds the rounded unit cost and TxtMoneda5 the line total. Example: 12.35 × 3
         ' = 37.05.
         TxtMoneda4.Text = Math.Round(costo, canDecimalesRedondeo)
-        TxtMoneda4.TextoSQL = TxtMoneda4.Text
+        TxtMoneda4.TextoSQL(TxtMoneda4.Text)
         ' Values are read back from the text boxes, so the line total uses the rounded unit cost.
         aux = TxtMoneda3.Text
         costo = TxtMoneda4.Text
-        TxtMoneda5.TextoSQL = costo * aux
+        TxtMoneda5.TextoSQL(costo * aux)
     End Sub
     ''' <summary>
     ''' A new quantity re-adds the product and marks raw materials as stale (red label) until
@@ -173,7 +173,7 @@ Partial Public Class OrdenProduccion
             If TxtMoneda3.Text <> "" Then
                 aux = TxtMoneda3.Text
                 costo = TxtMoneda4.Text
-                TxtMoneda5.TextoSQL = costo * aux
+                TxtMoneda5.TextoSQL(costo * aux)
                 AgregarProductos()
                 recalculo = False
                 calculo.ForeColor = Color.Red
@@ -311,9 +311,9 @@ Partial Public Class OrdenProduccion
 
                 TxtMoneda3.Text = TxtMoneda8.Text
                 cantidadprodtermi = TxtMoneda3.Text
-                TxtMoneda4.TextoSQL() = dtDetalleProducto.Rows(i).Item("COSTOPP")
+                TxtMoneda4.TextoSQL(dtDetalleProducto.Rows(i).Item("COSTOPP"))
                 costo = TxtMoneda4.Text
-                TxtMoneda5.TextoSQL() = costo * cantidadprodtermi
+                TxtMoneda5.TextoSQL(costo * cantidadprodtermi)
                 MakeDatasetProductos()
                 CargarMateriaPrima1(numregistro, 0)
                 limpiardetalle()
@@ -344,7 +344,7 @@ Partial Public Class OrdenProduccion
                         pos = 0
                         cantimateria = sentOrdenProduccion.StockDeProd(Val(codigoproducto), depsalida, EmpCodigo)
                         If canti > cantimateria Then
-                            TxtMoneda6.TextoSQL = canti - cantimateria
+                            TxtMoneda6.TextoSQL(canti - cantimateria)
                         End If
                         canti = 0
                         canti += dtMateriaPrima.DefaultView.Item(i).Item("CANTIDAD")
@@ -358,7 +358,7 @@ Partial Public Class OrdenProduccion
                 cantimateria = sentOrdenProduccion.StockDeProd(Val(codigoproducto), depsalida, EmpCodigo)
                 If posicion >= 0 Then
                     If canti > cantimateria Then
-                        TxtMoneda6.TextoSQL = canti - cantimateria
+                        TxtMoneda6.TextoSQL(canti - cantimateria)
                     End If
                 End If
                 dtMateriaPrima.DefaultView.Sort = ""
@@ -410,9 +410,9 @@ Partial Public Class OrdenProduccion
             TextBox10.Text = dtProductos.Rows(i).Item("PRODUCTO")
             TxtMoneda3.Text = dtProductos.Rows(i).Item("CANTIDAD")
             cantidadprodtermi = TxtMoneda3.Text
-            TxtMoneda4.TextoSQL() = dtProductos.Rows(i).Item("COSTO")
+            TxtMoneda4.TextoSQL(dtProductos.Rows(i).Item("COSTO"))
             aux = TxtMoneda4.Text
-            TxtMoneda5.TextoSQL() = aux * cantidadprodtermi
+            TxtMoneda5.TextoSQL(aux * cantidadprodtermi)
             CargarMateriaPrima1(numregistro, 0)
             limpiardetalle()
         Next i

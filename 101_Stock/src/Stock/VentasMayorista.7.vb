@@ -34,7 +34,7 @@ Partial Public Class VentasMayorista
         If c = 0 Then
             For Linea_1 = 0 To c
                 CType(TxtMoneda16, TextBox).Text = CStr(Linea_1)
-                Dim v As TxtMoneda = TxtMoneda13
+                Dim v As TxtMoneda.TxtMoneda = TxtMoneda13
                 CType(v, TextBox).Text = CStr(a2)
                 TxtMoneda13.TextoSQL(CType(v, TextBox).Text)
 
@@ -50,7 +50,7 @@ Partial Public Class VentasMayorista
 
             For Linea_1 = 1 To c
                 CType(TxtMoneda16, TextBox).Text = CStr(Linea_1)
-                Dim v As TxtMoneda = TxtMoneda13
+                Dim v As TxtMoneda.TxtMoneda = TxtMoneda13
                 CType(v, TextBox).Text = CStr(a2)
                 TxtMoneda13.TextoSQL(CType(v, TextBox).Text)
                 TextBox25.Text = CStr(a)
@@ -70,14 +70,14 @@ Partial Public Class VentasMayorista
             Else
                 If Suma > b2 Then
                     b = CDec(detCobranza.Rows(c - 1)("Importe"))
-                    Dim v As TxtMoneda = TxtMoneda13
+                    Dim v As TxtMoneda.TxtMoneda = TxtMoneda13
                     CType(v, TextBox).Text = CStr(b - (Suma - b2))
                     TxtMoneda13.TextoSQL(CType(v, TextBox).Text)
                     detCobranza.Rows(c - 1)("Importe") = CType(v, TextBox).Text
 
                 Else
                     b = CDec(detCobranza.Rows(c - 1)("Importe"))
-                    Dim v As TxtMoneda = TxtMoneda13
+                    Dim v As TxtMoneda.TxtMoneda = TxtMoneda13
                     CType(v, TextBox).Text = CStr(b + (b2 - Suma))
                     TxtMoneda13.TextoSQL(CType(v, TextBox).Text)
                     detCobranza.Rows(0)("Importe") = CType(v, TextBox).Text
@@ -91,7 +91,7 @@ Partial Public Class VentasMayorista
         End If
         MakeDataStyleCobranza()
         DgCuotas.DataSource = myDataSet2.Tables("detCobranza")
-        Dim VV As TxtMoneda = TxtMoneda14
+        Dim VV As TxtMoneda.TxtMoneda = TxtMoneda14
         CType(VV, TextBox).Text = CStr(Suma)
         TxtMoneda14.TextoSQL(CType(VV, TextBox).Text)
 
@@ -400,7 +400,7 @@ Partial Public Class VentasMayorista
             Importe = CDec(detCobranza.Rows(I - 1)("Importe"))
             Suma_Totales = Suma_Totales + Importe
         Next
-        Dim VV As TxtMoneda = TxtMoneda14
+        Dim VV As TxtMoneda.TxtMoneda = TxtMoneda14
         CType(VV, TextBox).Text = CStr(Suma_Totales)
         TxtMoneda14.TextoSQL(CType(VV, TextBox).Text)
 
