@@ -104,7 +104,7 @@ Partial Public Class EntregaMercaderia
     ''' Nothing, or "NULL" in any letter case, becomes DBNull. This covers both the "NULL" markers
     ''' and the lowercase "null" set for the transfer order.
     ''' </summary>
-    Private Shared Function ValorONulo(ByVal valor As String) As Object
+    Private Shared Function ValorONulo2(ByVal valor As String) As Object
         If valor Is Nothing OrElse String.Equals(valor, "NULL", StringComparison.OrdinalIgnoreCase) Then
             Return DBNull.Value
         End If
@@ -152,7 +152,7 @@ Partial Public Class EntregaMercaderia
         b = Date.Parse(Now, formato)
         strFecha = b
 
-        ' An empty or "0" freight value becomes the marker "NULL", which ValorONulo sends as
+        ' An empty or "0" freight value becomes the marker "NULL", which ValorONulo2 sends as
         ' DBNull. Other values swap a comma for a dot, so "1,5" kms becomes "1.5".
         If nroFactFlete = "" Or nroFactFlete = "0" Then
             nroFactFlete = "NULL"
@@ -271,11 +271,11 @@ Partial Public Class EntregaMercaderia
                 comando.Parameters.AddWithValue("@pFecGra", strFecha & " ")
                 comando.Parameters.AddWithValue("@pFechaTermino", If(FechaTermino, ""))
                 comando.Parameters.AddWithValue("@pDireccion", If(direccion, ""))
-                comando.Parameters.AddWithValue("@pOrdenTransfer", ValorONulo(codigo_ordentransfer))
-                comando.Parameters.AddWithValue("@pNroFactFlete", ValorONulo(nroFactFlete))
-                comando.Parameters.AddWithValue("@pKmsRecorridos", ValorONulo(kmsRecorridos))
-                comando.Parameters.AddWithValue("@pPrecioFlete", ValorONulo(precioFlete))
-                comando.Parameters.AddWithValue("@pIvaFlete", ValorONulo(ivaFlete))
+                comando.Parameters.AddWithValue("@pOrdenTransfer", ValorONulo2(codigo_ordentransfer))
+                comando.Parameters.AddWithValue("@pNroFactFlete", ValorONulo2(nroFactFlete))
+                comando.Parameters.AddWithValue("@pKmsRecorridos", ValorONulo2(kmsRecorridos))
+                comando.Parameters.AddWithValue("@pPrecioFlete", ValorONulo2(precioFlete))
+                comando.Parameters.AddWithValue("@pIvaFlete", ValorONulo2(ivaFlete))
                 dr = comando.ExecuteReader
                 ' strCodigo is assigned only here, and only this branch enables the commit.
                 If dr.HasRows Then
