@@ -12,19 +12,9 @@ Partial Public Class Compras
 
 #Region "Declaraciones"
 
-    Private funcion As Funcion.Funcion
-    Private auditoria As SentAuditoria.Auditoria
 
-    Private ser As BD.ABD
-    Private sqlc As SqlConnection
-    Private cmd As SqlCommand
-    Private myTrans As SqlTransaction
 
-    Private sql As String
 
-    Private dr As SqlDataReader
-    Private cantidad As String
-    Private costopp As String
 
 #End Region
 

@@ -3,12 +3,6 @@ Imports System.Data.SqlClient
 Namespace SentCompras
 Partial Public Class Compras
 
-    Private costo_promedio As String
-    Private porcentaje As String
-    Private costo As String
-    Private poriva As String
-    Private ultimocosto As String
-    Private costoBruto As String
 
     ''' <summary>
     ''' Replaces a purchase and all its child rows in one transaction. Every child set is deleted

@@ -3,17 +3,7 @@ Imports System.Data.SqlClient
 Namespace SentCompras
 Partial Public Class Compras
 
-    Private da As SqlDataAdapter
 
-    Private dtCodigo As DataTable
-    Private dtDescripcion As DataTable
-    Private dtProducto As DataTable
-    Private dtDetalle As DataTable
-    Private dtCuotas As DataTable
-    Private dtOrdenCompra As DataTable
-    Private dtGastoCompra As DataTable
-    Private dtPorcentajePrecio As DataTable
-    Private dtFormaPago As DataTable
 
     Public Function Produccion(ByVal codCompra As Long, ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Integer, ByVal fecha As String,
                               ByVal cotizacion1 As String, ByVal cotizacion2 As String, ByVal detalles As DataTable, ByVal iniciarProduccion As Boolean, ByVal actualizarProduccion As Boolean, _

@@ -3,11 +3,6 @@ Imports SentAuditoria.Elementos
 
 Namespace SentCompras
 Partial Public Class Compras
-    Private dtCheque As DataTable
-    Private dtTarjeta As DataTable
-    Private dtNotaCredito As DataTable
-    Private dtAcumulado As DataTable
-    Private dtRetencion As DataTable
 
     Public Function DsRecorrerFormasPago(ByVal CodigoCompra As Long) As DataTable
         ser.Abrir(sqlc)

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-Namespace TaldaRia
+Namespace SentCompras
 Partial Public Class Compras
     Private funcion As New Funcion.Funcion
     Private auditoria As New VelneLin.Auditoria
