@@ -474,45 +474,4 @@ Partial Public Class Ventas
 
     End Function
 
-    ''' <summary>
-    ''' Restricts the codes to one branch. The branch code arrives as text and is passed as a
-    ''' parameter.
-    ''' </summary>
-    Public Function DsRecorrerCodigoSursalPertenece(ByVal codigo_empresa As Int64, ByVal tipoprecio As Integer, ByVal codSucPertenece As String, Optional ByVal con_presupuesto As String = "N") As DataSet
-
-        cnn = New SqlConnection()
-        cnn = ser.Abrir()
-
-        da = New SqlDataAdapter
-        sql = ""
-        sql = "SELECT codventa FROM ventas V WHERE V.codempresa = " & codigo_empresa & " AND codsucursal = @CODSUCURSAL AND V.ESTADO <> 5 "
-        da = New SqlDataAdapter(sql, cnn)
-        da.SelectCommand.Parameters.AddWithValue("@CODSUCURSAL", codSucPertenece)
-        ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
-        Return ds
-
-    End Function
-
-    ''' <summary>
-    ''' Branch filter combined with the ESTADO 1 and 5 exclusion and the ENTREGADO filter.
-    ''' </summary>
-    Public Function DsRecorrerCodigoSursalPerteneceEntregado(ByVal codigo_empresa As Int64, ByVal tipoprecio As Integer, ByVal codSucPertenece As String, ByVal entregado As Int16, Optional ByVal con_presupuesto As String = "N") As DataSet
-
-        cnn = New SqlConnection()
-        cnn = ser.Abrir()
-
-        da = New SqlDataAdapter
-        sql = ""
-        sql = "SELECT codventa FROM ventas V WHERE V.codempresa = " & codigo_empresa & " AND codsucursal = @CODSUCURSAL AND V.ESTADO NOT IN(1,5) AND V.ENTREGADO = " & entregado
-        da = New SqlDataAdapter(sql, cnn)
-        da.SelectCommand.Parameters.AddWithValue("@CODSUCURSAL", codSucPertenece)
-        ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
-        Return ds
-
-    End Function
-
 End Class
