@@ -33,6 +33,7 @@ Partial Public Class Cobranzas
             Dim importeEntregado, entregado, TotalImporte, importe_recibo, ImporteMonedaPrincipalFactura, ImporteMonedaPrincipalEntregado, vuelto_MR, Total_MR As Decimal
             Dim tipo, Tentregado As String
             Dim CodForCobro As Long
+            Dim DecimalPrincipal, canDecimales As Integer, CotizacionDia As Decimal
             Dim Seteado As Integer
             ' CDec parses with the current culture. It runs inside the Try, so a bad amount rolls
             ' back and returns 0.
@@ -226,7 +227,7 @@ Partial Public Class Cobranzas
                                     sql = "INSERT INTO FACTURAAFECTADA(CODAFECTADA, CODCOBRANZA, CODVENTA, CODNUMEROCUOTA, " &
                                           "CODMONEDA, CODFORCOBRO, IMPORTE, CODUSUARIO, CODEMPRESA, FECGRA) " &
                                           "VALUES(" & CodAfectada & ", " & CodCobranza & ", @CodVenta, @Cuota, " &
-                                          "" & CodMoneda & ", " & CodForCobro & ", @Importe, " & CodUsuario & ", " & CodEmpresa & ", " & "Getdate())"
+                                          "" & CodMonedaN & ", " & CodForCobro & ", @Importe, " & CodUsuario & ", " & CodEmpresa & ", " & "Getdate())"
                                     cmd.CommandText = sql
                                     cmd.Parameters.Clear()
                                     cmd.Parameters.AddWithValue("@CodVenta", DetFactura.Rows(contFac).Item("Codventa"))
@@ -267,7 +268,7 @@ Partial Public Class Cobranzas
                                     sql = "INSERT INTO FACTURAAFECTADA2(CODAFECTADA2, CODCOBRANZA, CODPAGARE, NUMEROCUOTA, " &
                                           "CODMONEDA, CODFORCOBRO, IMPORTE, CODUSUARIO, CODEMPRESA, FECGRA) " &
                                           "VALUES(" & CodAfectada & ", " & CodCobranza & ", @CodPagare, @Cuota, " &
-                                          "" & CodMoneda & ", " & CodForCobro & ", @Importe, " & CodUsuario & ", " & CodEmpresa & ", " & "Getdate())"
+                                          "" & CodMonedaN & ", " & CodForCobro & ", @Importe, " & CodUsuario & ", " & CodEmpresa & ", " & "Getdate())"
                                     cmd.CommandText = sql
                                     cmd.Parameters.Clear()
                                     cmd.Parameters.AddWithValue("@CodPagare", DetFactura.Rows(contFac).Item("CodPagare"))

@@ -77,6 +77,7 @@ Partial Public Class Ventas
             codClienteprofesional = "NULL"
         End If
 
+        Dim fechahoraSistema As Date
         fechahoraSistema = Date.Parse(Now, formato)
         strFecha = fechahoraSistema
 

@@ -40,6 +40,7 @@ Partial Public Class Inventario
         cm.Parameters.AddWithValue("@COTIZACION1", If(cotizacion1, ""))
         cm.Parameters.AddWithValue("@COTIZACION2", If(cotizacion2, ""))
         formato = New System.Globalization.CultureInfo("es-PY", True)
+        Dim fec As Date
         fec = DateTime.Parse(VB.Now, formato)
         ' strFecha is the current time as text and is written quoted into FECGRA of the AJUSTE
         ' headers and of new PRODUCTOSUCURSAL rows.
