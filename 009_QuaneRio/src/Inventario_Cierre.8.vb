@@ -38,6 +38,7 @@ Partial Public Class Inventario_Cierre
         ' runs with the batch of an earlier row.
         cmd.Parameters.AddWithValue("@LOTE", "")
 
+        Dim fec As Date
         fec = Date.Parse(Now, formato)
         strFecha = CStr(fec)
         ' New rows get strFecha as FECGRA and updated rows get FechaGrab. Both are passed as
