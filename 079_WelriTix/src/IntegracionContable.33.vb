@@ -4,7 +4,7 @@ Partial Public Class IntegracionContable
     Public Function ComprasProveedoresTipoGasto(ByVal codEmpresa As Long, ByVal codUsuario As Long, ByVal candecimalesimporte As Integer, ByVal CondicionesCompras As String) As String
         Dim Contador As Long
         Dim Salida As String
-        Dim ContCompras As New GalleTor.LibroCompra
+        Dim ContCompras As New SentLibroCompra.LibroCompra
         Dim NroAsiento As Long = ContCompras.NuevaCompra(codEmpresa)
 
         sql = ""

@@ -19,8 +19,8 @@ Public Class Orden
     Dim da As SqlDataAdapter
     Dim cnn As SqlConnection
     Dim ser As New ABD
-    Dim max As New Funcion
-    Dim sentFuncion As New Funcion
+    Dim max As New Funcion.Funcion
+    Dim sentFuncion As New Funcion.Funcion
     Dim sentFuncion2 As New Cadenas
     Dim sentdetpc As New DetPc
     Dim codA As Long
