@@ -11,8 +11,8 @@ Public Class PresupuestoVenta
     Dim da As SqlDataAdapter
     Dim cnn As SqlConnection
     Dim ser As New ABD
-    Dim max As New Funcion
-    Dim sentFuncion As New Funcion
+    Dim max As New Funcion.Funcion
+    Dim sentFuncion As New Funcion.Funcion
     Dim sentFuncion2 As New Cadenas
     Dim sentdetpc As New DetPc
     Dim codA As Int64
