@@ -579,7 +579,7 @@ Public Class frmRutas
         Dim tituloReporte As String = "Listado de Rutas"
 
         Ver = New VerInformes
-        reporte = New Reportes.infLinea
+        reporte = New infLinea
         ' The list is printed through the infLinea report layout, and the viewer is opened without
         ' blocking this form.
         reporte.SetDataSource(informe.infRuta(1, tituloReporte))
