@@ -520,7 +520,7 @@ Public Class PRODUCTOS_CLIENTES_VENTAS_RECHAZADAS
     Public Sub mostrarInforme(ByVal condiciones As String, ByVal tabla As Integer, ByVal tipoinforme As Integer)
         If tabla = 1 And tipoinforme = 1 Then
             'si la tabla es la de ventas y es suma de productos
-            Dim RptComprobante As New Stock.Reportes.InformeProductosEnVentasRechazadasPorCliente()
+            Dim RptComprobante As New Reportes.InformeProductosEnVentasRechazadasPorCliente()
             ' Each run replaces Ver with a new viewer window, opened maximized.
             Ver = New VerInformes
             ' The report gets both the built condition and the raw text of every bound and date.
@@ -532,7 +532,7 @@ Public Class PRODUCTOS_CLIENTES_VENTAS_RECHAZADAS
         End If
         If tabla = 1 And tipoinforme = 2 Then
             'si la tabla es la de ventas y es listado de comprobantes
-            Dim RptComprobante As New Stock.Reportes.infListaComprobantesRechazadosxdxdxd()
+            Dim RptComprobante As New Reportes.infListaComprobantesRechazadosxdxdxd()
             Ver = New VerInformes
             RptComprobante.SetDataSource(informe.infListaComprobantesVentasRechazadas(condiciones, txtdesdecliente.Text, txthastacliente.Text, txtdesdeproducto.Text, txthastaproducto.Text, Fecha1.Text.Trim, Fecha2.Text.Trim))
             Ver.MyCrystalReportViewer1.DisplayGroupTree = False
@@ -542,7 +542,7 @@ Public Class PRODUCTOS_CLIENTES_VENTAS_RECHAZADAS
         End If
         If tabla = 2 And tipoinforme = 1 Then
             'si la tabla es la de devoluciones y es suma de productos
-            Dim RptComprobante As New Stock.Reportes.informeDevolucionesRechazadasSumaProductosPorCliente()
+            Dim RptComprobante As New Reportes.informeDevolucionesRechazadasSumaProductosPorCliente()
             Ver = New VerInformes
             RptComprobante.SetDataSource(informe.infDevolucionesRechazadasSumaProductosPorCliente(condiciones, txtdesdecliente.Text, txthastacliente.Text, txtdesdeproducto.Text, txthastaproducto.Text, Fecha1.Text.Trim, Fecha2.Text.Trim))
             Ver.MyCrystalReportViewer1.DisplayGroupTree = False
@@ -552,7 +552,7 @@ Public Class PRODUCTOS_CLIENTES_VENTAS_RECHAZADAS
         End If
         If tabla = 2 And tipoinforme = 2 Then
             'si la tabla es la de devoluciones y es listado de comprobantes
-            Dim RptComprobante As New Stock.Reportes.listarcomprobantesrechazadosdevolucionesxdxdxd()
+            Dim RptComprobante As New Reportes.listarcomprobantesrechazadosdevolucionesxdxdxd()
             Ver = New VerInformes
             RptComprobante.SetDataSource(informe.infListaComprobantesDevolucionesRechazadas(condiciones, txtdesdecliente.Text, txthastacliente.Text, txtdesdeproducto.Text, txthastaproducto.Text, Fecha1.Text.Trim, Fecha2.Text.Trim))
             Ver.MyCrystalReportViewer1.DisplayGroupTree = False

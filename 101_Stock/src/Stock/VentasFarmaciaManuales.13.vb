@@ -430,7 +430,7 @@ Partial Public Class VentasFarmaciaManuales
         Dim remi As String
         Dim sist As Funcion.Sistema = New Funcion.Sistema
         Dim imp As SentInformes.Informes = New SentInformes.Informes
-        Dim formp As Stock.Reportes.impRemision = New Stock.Reportes.impRemision
+        Dim formp As impRemision = New impRemision
 
 
         remi = sist.AppPath(False)
