@@ -12,6 +12,13 @@ namespace NotaCredito
         {
             this.notaCredito = notaCredito;
         }
-        public NotaCredito notaCredito { get; set; }       
+        /// <summary>
+        /// The same envelope for the note of EsquemasFacturacionElectronica, which DevolucionDE sends.
+        /// </summary>
+        public Root(EsquemasFacturacionElectronica.NotaCredito notaCredito)
+        {
+            this.notaCredito = notaCredito;
+        }
+        public object notaCredito { get; set; }       
     }
 }
