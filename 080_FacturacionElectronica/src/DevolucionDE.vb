@@ -13,7 +13,7 @@ Public Class DevolucionDE
     Public CantidadMilisegundosEntrePeticiones As Long = 1000
     Public CantidadReintentosParaAsincrono As Long = 60
     Dim dtcodDevolucion As DataTable
-    Public Property ProcesarDE As ProcesarDE
+    Public Property ProcesarDE As ProcesarDE Implements IDocumentoElectronico.ProcesarDE
     Dim imprimir As Boolean
     Dim impresora As String
     Dim AppPath As String
