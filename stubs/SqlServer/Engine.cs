@@ -636,8 +636,16 @@ namespace SqlServer
             var have = Table(name);
             if (have == null) Exec("CREATE TABLE " + Q(name) + " (" + cols + ")");
             else
+            {
+                // A table declared again (in another schema file) keeps its columns and gains the new ones.
+                var merged = have.Cols.Select(h => ti.Cols.FirstOrDefault(c => c.Name.Equals(h.Name, StringComparison.OrdinalIgnoreCase)) ?? h).ToList();
                 foreach (var c in ti.Cols.Where(c => !have.Cols.Any(h => h.Name.Equals(c.Name, StringComparison.OrdinalIgnoreCase))))
+                {
                     Exec("ALTER TABLE " + Q(name) + " ADD COLUMN " + Q(c.Name) + " " + Affinity(c.T));
+                    merged.Add(c);
+                }
+                ti.Cols = merged; ti.Key = ti.Key ?? have.Key;
+            }
             lock (cat) cat.Tables[name] = ti;
         }
 
