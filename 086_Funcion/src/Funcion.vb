@@ -11,14 +11,33 @@ Partial Public Class Funcion
     Inherits Necesarios
 
     ''' <summary>
-    ''' Some callers pass a sixth argument, True or an empty string. The lookup is the same.
+    ''' Necesarios' lookup, through Consultar, so that the company and the value may carry the SQL
+    ''' that the callers append to them. Some callers pass a sixth argument, True or an empty
+    ''' string; the lookup is the same. "0" when no row matches or the query fails.
     ''' </summary>
-    Public Overloads Function Descripcion_Tabla(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal variable_ingresada As String, ByVal codigo_empresa As Long, ByVal opcion As Object) As String
-        Return Descripcion_Tabla(nombre_campo, nombre_tabla, campo_buscado, variable_ingresada, codigo_empresa)
+    Public Shadows Function Descripcion_Tabla(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal variable_ingresada As String, ByVal codigo_empresa As String, Optional ByVal opcion As Object = Nothing) As String
+        Dim valor As Object
+        Try
+            valor = Consultar("SELECT RTRIM(" & nombre_campo & ") AS DESCRIPCION FROM " & nombre_tabla & " WHERE " & campo_buscado & " = @VALOR AND CODEMPRESA = @EMPRESA", If(variable_ingresada, ""), If(codigo_empresa, ""))
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            Return CStr(0)
+        End Try
+        If valor Is Nothing OrElse IsDBNull(valor) Then Return CStr(0)
+        Return CStr(valor)
     End Function
 
-    Public Overloads Function Validar_Tabla(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal variable_ingresada As String, ByVal codigo_empresa As String, ByVal opcion As Object) As Long
-        Return Validar_Tabla(nombre_campo, nombre_tabla, campo_buscado, variable_ingresada, codigo_empresa)
+    ''' <summary>
+    ''' Necesarios' lookup of the highest code, through Consultar like Descripcion_Tabla. No row or
+    ''' a value that is no number gives 0; a failing query reaches the caller.
+    ''' </summary>
+    Public Shadows Function Validar_Tabla(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal variable_ingresada As String, ByVal codigo_empresa As String, Optional ByVal opcion As Object = Nothing) As Long
+        Dim valor As Object = Consultar("SELECT MAX(" & nombre_campo & ") AS maximo FROM " & nombre_tabla & " where " & campo_buscado & " = @VALOR and codempresa = @EMPRESA", If(variable_ingresada, ""), If(codigo_empresa, ""))
+        Try
+            Return CLng(valor)
+        Catch ex As Exception
+            Return 0
+        End Try
     End Function
 
     ''' <summary>
@@ -220,8 +239,40 @@ Partial Public Class Funcion
 
     ''' <summary>
     ''' Runs a one-value query on its own connection with @VALOR and @EMPRESA bound when given.
+    ''' The callers' templates read "... = '<value>' ... CODEMPRESA = <company>", and many callers
+    ''' add SQL to those two: a company such as "1 AND PRODUCTOACTIVO = 1", or a value that closes
+    ''' its quote and goes on, such as "5' AND ESTADO = '1" or "1' --". The company's leading number
+    ''' is bound and the rest is appended after @EMPRESA. In a value, the text up to the quote that
+    ''' closes it ('' stands for a quote inside the value) is bound, and the rest is appended after
+    ''' @VALOR with the closing quote that the template had.
     ''' </summary>
     Private Function Consultar(ByVal consulta As String, ByVal valor As Object, Optional ByVal empresa As Object = Nothing) As Object
+        If TypeOf valor Is String Then
+            Dim texto As String = CStr(valor)
+            Dim i As Integer = 0
+            Dim propio As New System.Text.StringBuilder
+            Do While i < texto.Length
+                If texto(i) = "'"c Then
+                    If i + 1 < texto.Length AndAlso texto(i + 1) = "'"c Then
+                        propio.Append("'"c)
+                        i += 2
+                        Continue Do
+                    End If
+                    consulta = Agregar(consulta, "@VALOR", texto.Substring(i + 1) & "'")
+                    valor = propio.ToString
+                    Exit Do
+                End If
+                propio.Append(texto(i))
+                i += 1
+            Loop
+        End If
+        If TypeOf empresa Is String Then
+            Dim partes As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(CStr(empresa), "^\s*(\d+)(\D.*)$", System.Text.RegularExpressions.RegexOptions.Singleline)
+            If partes.Success Then
+                consulta = Agregar(consulta, "@EMPRESA", partes.Groups(2).Value)
+                empresa = partes.Groups(1).Value
+            End If
+        End If
         Dim aux As New BD.ABD
         Dim conn = aux.Abrir()
         Try
@@ -232,6 +283,15 @@ Partial Public Class Funcion
         Finally
             aux.Cerrar(conn)
         End Try
+    End Function
+
+    ''' <summary>
+    ''' The query with the caller's SQL put right after the first mark of the parameter.
+    ''' </summary>
+    Private Shared Function Agregar(ByVal consulta As String, ByVal parametro As String, ByVal resto As String) As String
+        Dim i As Integer = consulta.IndexOf(parametro, StringComparison.Ordinal)
+        If i < 0 Then Return consulta
+        Return consulta.Insert(i + parametro.Length, " " & resto & " ")
     End Function
 
 End Class

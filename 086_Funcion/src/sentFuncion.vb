@@ -6,7 +6,7 @@ Public Module sentFuncion
 
     Private ReadOnly instancia As New Funcion
 
-    Public Function Descripcion_Tabla(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal variable_ingresada As String, ByVal codigo_empresa As Long, Optional ByVal opcion As Object = Nothing) As String
+    Public Function Descripcion_Tabla(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal variable_ingresada As String, ByVal codigo_empresa As String, Optional ByVal opcion As Object = Nothing) As String
         Return instancia.Descripcion_Tabla(nombre_campo, nombre_tabla, campo_buscado, variable_ingresada, codigo_empresa)
     End Function
 
