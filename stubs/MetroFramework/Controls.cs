@@ -45,4 +45,8 @@ namespace MetroFramework.Controls
     {
         public bool UseSelectable { get; set; }
     }
+
+    public class MetroPanel : Panel
+    {
+    }
 }

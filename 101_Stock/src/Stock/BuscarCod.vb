@@ -11,7 +11,7 @@ Namespace stock
 Public Class BuscarCod
 
     Dim sentFuncion As New Funcion.Funcion, veces As Integer = 1
-    Dim codusu As New Funcion.Funcion(), MDI As New MDIStock()
+    Dim codusu As New Funcion.Funcion(), MDI As New MDIStock2()
     Dim b As Integer
     ''' <summary>
     ''' These are typed As Object, so every member access below is late-bound. A misspelt property

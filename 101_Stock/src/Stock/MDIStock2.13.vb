@@ -27,18 +27,6 @@ Partial Public Class MDIStock2
         End If
     End Sub
 
-    ''' <summary>
-    ''' Runs once, because the handler stops its own timer. Going to Minimized and then Maximized
-    ''' re-shows the window maximized, and clearing TopMost afterwards lets other windows be placed
-    ''' above it again.
-    ''' </summary>
-    Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles Timer2.Tick
-        Me.WindowState = FormWindowState.Minimized
-        Me.WindowState = FormWindowState.Maximized
-        Me.TopMost = False
-        Timer2.Stop()
-    End Sub
-
     Private Sub ProductosConStockMinimoOCeroToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ProductosConStockMinimoOCeroToolStripMenuItem.Click
         Dim frminv As New ProductoStockMinimo
         ModuloCodigo = "Minimo de Stock"

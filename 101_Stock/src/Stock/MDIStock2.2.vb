@@ -150,141 +150,225 @@ Partial Public Class MDIStock2
     End Sub
 
 
-    Private Sub ClienteToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ClienteToolStripMenuItem1.Click
 
-        Dim cliente As New Cliente
-        ModuloCodigo = "Cliente"
-        If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
-            MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
-            Exit Sub
-        End If
 
-        ' The access check comes first and the form is opened next. Button permissions are applied
-        ' after that, to this instance's buttons.
-        AbreForm(cliente)
-
-        ModuloCodigo = "Cliente"
-        ' Failing to grant permissions only shows a message. The form that was just opened stays
-        ' open.
-        If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", cliente.cmdAnterior, cliente.cmdPrimero, cliente.cmdSiguiente, cliente.cmdUltimo, cliente.cmdEliminar, cliente.cmdBuscar, cliente.cmdNuevo, cliente.cmdModificar, EmpCodigo) Then MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
-        ' ModuloCodigo is still set to this value after the handler returns.
-        ModuloCodigo = "Modificar Limite de Credito"
-
+    Private Sub ToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem3.Click
+        Dim i As Integer
+        For i = 0 To Me.MdiChildren.Length - 1
+            Me.MdiChildren(0).Close()
+        Next
+        Me.Refresh()
     End Sub
 
-    Private Sub ProveedorToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ProveedorToolStripMenuItem1.Click
-
-        Dim prov As New Proveedor
-        ModuloCodigo = "Proveedor"
-        If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
-            MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
-            Exit Sub
-        End If
-
-        AbreForm(prov)
-
-        If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", prov.cmdAnterior, prov.cmdPrimero, prov.cmdSiguiente, prov.cmdUltimo, prov.cmdEliminar, prov.cmdBuscar, prov.cmdNuevo, prov.cmdModificar, EmpCodigo) Then MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
+    Private Sub ToolStripMenuItem5_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem5.Click
+        Me.LayoutMdi(System.Windows.Forms.MdiLayout.Cascade)
     End Sub
 
-    Private Sub CobradoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CobradoToolStripMenuItem.Click
-
-        Dim cobrador As New Cobrador
-        ModuloCodigo = "Cobrador"
-        If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
-            MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
-            Exit Sub
-        End If
-
-        AbreForm(cobrador)
-
-        If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", cobrador.cmdAnterior, cobrador.cmdPrimero, cobrador.cmdSiguiente, cobrador.cmdUltimo, cobrador.cmdEliminar, cobrador.cmdBuscar, cobrador.cmdNuevo, cobrador.cmdModificar, EmpCodigo) Then MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
-
+    Private Sub ToolStripMenuItem7_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem7.Click
+        Me.LayoutMdi(MdiLayout.TileHorizontal)
     End Sub
 
-    Private Sub VendedorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VendedorToolStripMenuItem.Click
-
-        Dim vendedor As New Vendedor
-        ModuloCodigo = "Vendedor"
-        If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
-            MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
-            Exit Sub
-        End If
-
-        AbreForm(vendedor)
-
-        If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", vendedor.cmdAnterior, vendedor.cmdPrimero, vendedor.cmdSiguiente, vendedor.cmdUltimo, vendedor.cmdEliminar, vendedor.cmdBuscar, vendedor.cmdNuevo, vendedor.cmdModificar, EmpCodigo) Then MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
-
-
+    Private Sub ToolStripMenuItem8_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem8.Click
+        Me.LayoutMdi(MdiLayout.TileVertical)
     End Sub
 
-    Private Sub ResponsableDeCompraToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ResponsableDeCompraToolStripMenuItem.Click
-
-        Dim comprador As New ResponsableCompra
-        ModuloCodigo = "Responsable de Compra"
-        If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
-            MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
-            Exit Sub
-        End If
-
-        AbreForm(comprador)
-
-        If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", comprador.cmdAnterior, comprador.cmdPrimero, comprador.cmdSiguiente, comprador.cmdUltimo, comprador.cmdEliminar, comprador.cmdBuscar, comprador.cmdNuevo, comprador.cmdModificar, EmpCodigo) Then MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
-
+    Private Sub ToolStripMenuItem10_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem10.Click
+        Try
+            Try
+                Dim sentSistema As New Funcion.Sistema
+                Dim FileName As String = sentSistema.AppPath(False) & "\ELRIVO.HLP"
+                If File.Exists(FileName) Then
+                    Shell("C:\WINDOWS\winhlp32.exe " & FileName & "", AppWinStyle.NormalFocus)
+                Else
+                    MsgBox("La ayuda no está instalada", MsgBoxStyle.Information, "ElriVo®")
+                End If
+            Catch ex As Exception
+                MsgBox("El Sistema no puede iniciar la ayuda", MsgBoxStyle.Information, "ElriVo®")
+            End Try
+        Finally
+        End Try
     End Sub
 
-    Private Sub ProductoToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ProductoToolStripMenuItem1.Click
-
-        ' Here the access check runs before the form is created, so a denied user never builds a
-        ' Producto.
-        ModuloCodigo = "Producto"
-        If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
-            MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
-            Exit Sub
-        End If
-
-        Dim tipoproducto As New Producto
-
-        AbreForm(tipoproducto)
-
-        If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", tipoproducto.cmdAnterior, tipoproducto.cmdPrimero, tipoproducto.cmdSiguiente, tipoproducto.cmdUltimo, tipoproducto.cmdEliminar, tipoproducto.cmdBuscar, tipoproducto.cmdNuevo, tipoproducto.cmdModificar, EmpCodigo) Then MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
+    Private Sub ToolStripMenuItem11_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem11.Click
+        Try
+            Try
+                Dim sentSistema As New Funcion.Sistema
+                Dim FileName As String = sentSistema.AppPath(False) & "\STOCK.HLP"
+                If File.Exists(FileName) Then
+                    Shell("C:\WINDOWS\winhlp32.exe " & FileName & "", AppWinStyle.NormalFocus)
+                Else
+                    MsgBox("La ayuda no está instalada", MsgBoxStyle.Information, "ElriVo®")
+                End If
+            Catch ex As Exception
+                MsgBox("El Sistema no puede iniciar la ayuda", MsgBoxStyle.Information, "ElriVo®")
+            End Try
+        Finally
+        End Try
     End Sub
 
-    Private Sub ListaDePreciosToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ListaDePreciosToolStripMenuItem1.Click
+    Private Sub PcToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PcToolStripMenuItem.Click
+        If UsuNivel = 1 Then
+            Dim entrada As String = InputBox("Ingrese el Número de PC", "Configuración de PC", IpMaquina)
+            If entrada <> "" Then
+                IpMaquina = entrada
+                MetroLink1.Text = "PC = " + IpMaquina
 
-        Dim tipolista As New TipoListaPrecio
-        ModuloCodigo = "Lista de Precios"
-        If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
-            MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
-            Exit Sub
+                'Leer una Seccion del archivo XML
+                Dim asm As Reflection.Assembly
+                asm = Reflection.Assembly.GetExecutingAssembly
+
+                Dim ruta As String = asm.Location
+                Dim RutaDir As String = ruta
+                RutaDir = Path.GetDirectoryName(ruta)
+
+                Dim fic As New FileInfo(RutaDir + "\ElriVo.xml")
+                Dim doc As New Xml.XmlDocument
+                doc.Load(fic.FullName)
+                Dim nodo As Xml.XmlNode
+                For Each nodo In doc("configuration")("Usuario")
+                    If nodo.Name = "add" Then
+                        If nodo.Attributes.GetNamedItem("key").Value = "IpMaquina" Then
+                            nodo.Attributes.GetNamedItem("value").Value = IpMaquina
+                        End If
+                    End If
+                Next
+                doc.Save(fic.FullName)
+            End If
         End If
-
-        AbreForm(tipolista)
-
-        If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", tipolista.cmdAnterior, tipolista.cmdPrimero, tipolista.cmdSiguiente, tipolista.cmdUltimo, tipolista.cmdEliminar, tipolista.cmdBuscar, tipolista.cmdNuevo, tipolista.cmdModificar, EmpCodigo) Then MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
-
-
     End Sub
 
+    Private Sub NúmeroDeTimbradoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NúmeroDeTimbradoToolStripMenuItem.Click
+        If UsuNivel = 1 Then
+            Dim entrada As String = InputBox("Ingrese el Número de Timbrado", "Configuración de Timbrado", NroTimbrado)
+            If entrada <> "" Then
+                NroTimbrado = entrada
+                MetroLink1.Text = ""
+                MetroLink1.Text = "PC = " + IpMaquina
+                MetroLink1.Text = MetroLink1.Text.Trim + "   " + "Nro. Timbrado = " + NroTimbrado
 
-    Private Sub MantenimientoDePreciosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MantenimientoDePreciosToolStripMenuItem.Click
+                'Leer una Seccion del archivo XML
+                Dim asm As Reflection.Assembly
+                asm = Reflection.Assembly.GetExecutingAssembly
 
-        Dim tipolista As New MantenimientoPrecio
-        ' These two buttons belong to no form. They take the slots that receive cmdNuevo and
-        ' cmdModificar in the other screens.
-        Dim cmdAnular, cmdImprimir As New MetroFormCustomControls.CustomButton
-        ' Price maintenance uses the same module code as the price-list screen, so both are
-        ' governed by one permission.
-        ModuloCodigo = "Lista de Precios"
-        If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
-            MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
-            Exit Sub
+                Dim ruta As String = asm.Location
+                Dim RutaDir As String = ruta
+                RutaDir = Path.GetDirectoryName(ruta)
+
+                Dim fic As New FileInfo(RutaDir + "\ElriVo.xml")
+                Dim doc As New Xml.XmlDocument
+                doc.Load(fic.FullName)
+                Dim nodo As Xml.XmlNode
+                For Each nodo In doc("configuration")("Usuario")
+                    If nodo.Name = "add" Then
+                        If nodo.Attributes.GetNamedItem("key").Value = "NroTimbrado" Then
+                            nodo.Attributes.GetNamedItem("value").Value = NroTimbrado
+                        End If
+                    End If
+                Next
+                doc.Save(fic.FullName)
+            End If
         End If
-
-        AbreForm(tipolista)
-
-        If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", tipolista.cmdAnterior, tipolista.cmdPrimero, tipolista.cmdSiguiente, tipolista.cmdUltimo, tipolista.cmdEliminar, tipolista.cmdbuscar, cmdAnular, cmdImprimir, EmpCodigo) Then MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
-
     End Sub
 
+    Private Sub VerificarActualizacionesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VerificarActualizacionesToolStripMenuItem.Click
+        If (UsuNivel <> 1) Then Return
+        Dim RutaServidor As String = ""
+        Dim archivoDestino As String = ""
+        Dim webRequest As System.Net.HttpWebRequest
+        Try
+            Me.Refresh()
+            Cursor = Cursors.WaitCursor
+            Me.Enabled = False
+            Try
+                webRequest = DirectCast(System.Net.WebRequest.Create("http://updates.example/app/"), System.Net.HttpWebRequest)
+                webRequest.KeepAlive = False
+                webRequest.GetResponse()
+                If (webRequest.HaveResponse = False) Then
+                    MsgBox("No se pudo realizar la conección con el Servidor de actualizaciones." & vbNewLine & _
+                   "Verfique si está conectado a Internet.", MsgBoxStyle.Information, "Update")
+                    Return
+                End If
+            Catch ex As System.Net.WebException
+                MsgBox("No se pudo realizar la conección con el Servidor de actualizaciones." & vbNewLine & _
+                   "Verfique si está conectado a Internet.")
+                Return
+            Finally
+                webRequest.Abort()
+            End Try
+
+            Try
+                RutaServidor = "http://updates.example/app/Stock.rar"
+                archivoDestino = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\Stock.rar"
+                webRequest = DirectCast(System.Net.WebRequest.Create(RutaServidor), System.Net.HttpWebRequest)
+                webRequest.KeepAlive = True
+                webRequest.GetResponse()
+                If (webRequest.HaveResponse = True) Then
+                    If (MsgBox("Existen actualizaciones disponibles." & vbNewLine & _
+                        "¿Desea descargar la actualización?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes) Then
+                        MsgBox("El sistema pasará al estado de espera hasta completar la descarga." + _
+                               vbNewLine + "Este proceso puede tardar unos minutos.", MsgBoxStyle.Information, "Update")
+                        Me.Refresh()
+                        Me.WindowState = FormWindowState.Minimized
+                        Dim wcDescarga As New System.Net.WebClient()
+                        wcDescarga.DownloadFile(RutaServidor, archivoDestino)
+                        Me.WindowState = FormWindowState.Maximized
+                        MsgBox("Descarga completada. Reinicie el sistema", MsgBoxStyle.Information)
+                        Dim comando As String
+                        Try
+                            comando = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & _
+                             "\UnRar e -ep -o+ """ + archivoDestino + """ -x*.jpg"
+                            Shell(comando, AppWinStyle.Hide)
+                            End
+                        Catch ex As Exception
+                            MsgBox("No se pudo descomprimir el archivo", MsgBoxStyle.Information, "Sistema")
+                        End Try
+                    Else
+                        Return
+                    End If
+                Else
+                    MsgBox("No existen actualizaciones disponibles")
+                End If
+            Catch ex As System.Net.WebException
+                MsgBox("No existen actualizaciones disponibles")
+            Finally
+                webRequest.Abort()
+            End Try
+        Catch ex As Exception
+        Finally
+            Me.Enabled = True
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    Private Sub VerificarMódulosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VerificarMódulosToolStripMenuItem.Click
+        VerificarModulos()
+    End Sub
+
+    Private Sub CambiarDeEmpresaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CambiarDeEmpresaToolStripMenuItem.Click
+        Me.Close()
+        Application.Restart()
+    End Sub
+
+    Private Sub SalirToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SalirToolStripMenuItem.Click
+        GC.Collect()
+        End
+    End Sub
+
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+        ShowInTaskbar = True
+        Timer1.Stop()
+    End Sub
+
+    ''' <summary>
+    ''' Runs once, because the handler stops its own timer. Going to Minimized and then Maximized
+    ''' re-shows the window maximized, and clearing TopMost afterwards lets other windows be placed
+    ''' above it again.
+    ''' </summary>
+    Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles Timer2.Tick
+        Me.WindowState = FormWindowState.Minimized
+        Me.WindowState = FormWindowState.Maximized
+        Me.TopMost = False
+        Timer2.Stop()
+    End Sub
 End Class
 End Namespace

@@ -237,5 +237,140 @@ Partial Public Class MDIStock2
         End If
     End Sub
 
+
+    Private Sub ClienteToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ClienteToolStripMenuItem1.Click
+
+        Dim cliente As New Cliente
+        ModuloCodigo = "Cliente"
+        If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
+            MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
+            Exit Sub
+        End If
+
+        ' The access check comes first and the form is opened next. Button permissions are applied
+        ' after that, to this instance's buttons.
+        AbreForm(cliente)
+
+        ModuloCodigo = "Cliente"
+        ' Failing to grant permissions only shows a message. The form that was just opened stays
+        ' open.
+        If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", cliente.cmdAnterior, cliente.cmdPrimero, cliente.cmdSiguiente, cliente.cmdUltimo, cliente.cmdEliminar, cliente.cmdBuscar, cliente.cmdNuevo, cliente.cmdModificar, EmpCodigo) Then MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
+        ' ModuloCodigo is still set to this value after the handler returns.
+        ModuloCodigo = "Modificar Limite de Credito"
+
+    End Sub
+
+    Private Sub ProveedorToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ProveedorToolStripMenuItem1.Click
+
+        Dim prov As New Proveedor
+        ModuloCodigo = "Proveedor"
+        If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
+            MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
+            Exit Sub
+        End If
+
+        AbreForm(prov)
+
+        If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", prov.cmdAnterior, prov.cmdPrimero, prov.cmdSiguiente, prov.cmdUltimo, prov.cmdEliminar, prov.cmdBuscar, prov.cmdNuevo, prov.cmdModificar, EmpCodigo) Then MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
+    End Sub
+
+    Private Sub CobradoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CobradoToolStripMenuItem.Click
+
+        Dim cobrador As New Cobrador
+        ModuloCodigo = "Cobrador"
+        If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
+            MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
+            Exit Sub
+        End If
+
+        AbreForm(cobrador)
+
+        If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", cobrador.cmdAnterior, cobrador.cmdPrimero, cobrador.cmdSiguiente, cobrador.cmdUltimo, cobrador.cmdEliminar, cobrador.cmdBuscar, cobrador.cmdNuevo, cobrador.cmdModificar, EmpCodigo) Then MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
+
+    End Sub
+
+    Private Sub VendedorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VendedorToolStripMenuItem.Click
+
+        Dim vendedor As New Vendedor
+        ModuloCodigo = "Vendedor"
+        If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
+            MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
+            Exit Sub
+        End If
+
+        AbreForm(vendedor)
+
+        If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", vendedor.cmdAnterior, vendedor.cmdPrimero, vendedor.cmdSiguiente, vendedor.cmdUltimo, vendedor.cmdEliminar, vendedor.cmdBuscar, vendedor.cmdNuevo, vendedor.cmdModificar, EmpCodigo) Then MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
+
+
+    End Sub
+
+    Private Sub ResponsableDeCompraToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ResponsableDeCompraToolStripMenuItem.Click
+
+        Dim comprador As New ResponsableCompra
+        ModuloCodigo = "Responsable de Compra"
+        If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
+            MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
+            Exit Sub
+        End If
+
+        AbreForm(comprador)
+
+        If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", comprador.cmdAnterior, comprador.cmdPrimero, comprador.cmdSiguiente, comprador.cmdUltimo, comprador.cmdEliminar, comprador.cmdBuscar, comprador.cmdNuevo, comprador.cmdModificar, EmpCodigo) Then MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
+
+    End Sub
+
+    Private Sub ProductoToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ProductoToolStripMenuItem1.Click
+
+        ' Here the access check runs before the form is created, so a denied user never builds a
+        ' Producto.
+        ModuloCodigo = "Producto"
+        If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
+            MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
+            Exit Sub
+        End If
+
+        Dim tipoproducto As New Producto
+
+        AbreForm(tipoproducto)
+
+        If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", tipoproducto.cmdAnterior, tipoproducto.cmdPrimero, tipoproducto.cmdSiguiente, tipoproducto.cmdUltimo, tipoproducto.cmdEliminar, tipoproducto.cmdBuscar, tipoproducto.cmdNuevo, tipoproducto.cmdModificar, EmpCodigo) Then MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
+    End Sub
+
+    Private Sub ListaDePreciosToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ListaDePreciosToolStripMenuItem1.Click
+
+        Dim tipolista As New TipoListaPrecio
+        ModuloCodigo = "Lista de Precios"
+        If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
+            MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
+            Exit Sub
+        End If
+
+        AbreForm(tipolista)
+
+        If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", tipolista.cmdAnterior, tipolista.cmdPrimero, tipolista.cmdSiguiente, tipolista.cmdUltimo, tipolista.cmdEliminar, tipolista.cmdBuscar, tipolista.cmdNuevo, tipolista.cmdModificar, EmpCodigo) Then MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
+
+
+    End Sub
+
+    Private Sub MantenimientoDePreciosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MantenimientoDePreciosToolStripMenuItem.Click
+
+        Dim tipolista As New MantenimientoPrecio
+        ' These two buttons belong to no form. They take the slots that receive cmdNuevo and
+        ' cmdModificar in the other screens.
+        Dim cmdAnular, cmdImprimir As New MetroFormCustomControls.CustomButton
+        ' Price maintenance uses the same module code as the price-list screen, so both are
+        ' governed by one permission.
+        ModuloCodigo = "Lista de Precios"
+        If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
+            MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
+            Exit Sub
+        End If
+
+        AbreForm(tipolista)
+
+        If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", tipolista.cmdAnterior, tipolista.cmdPrimero, tipolista.cmdSiguiente, tipolista.cmdUltimo, tipolista.cmdEliminar, tipolista.cmdbuscar, cmdAnular, cmdImprimir, EmpCodigo) Then MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
+
+    End Sub
 End Class
 End Namespace

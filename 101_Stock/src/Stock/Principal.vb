@@ -120,7 +120,7 @@ Module Principal
     Public funcion As Funcion.Funcion
     Public informe As SentInformes.Informes
 
-    Public MDI As MDIStock
+    Public MDI As MDIStock2
 
     Public Ver As VerInformes
     Public reporte
@@ -179,7 +179,7 @@ Module Principal
             ' read this field when they run, so they fail if called before this point.
             funcion = New Funcion.Funcion
             informe = New Informes
-            MDI = New MDIStock
+            MDI = New MDIStock2
 
             informe.empCodigo = EmpCodigo
             informe.empDescripcion = EmpDescripcion
@@ -565,6 +565,7 @@ Module Principal
             Dim dtr As DataRow = New SentConfiguracion.Configuracion().DsRecuperarConfiguracionMail().Rows(0)
             ' The new object is assigned before its fields are filled. A NULL column partway
             ' through leaves it partly set.
+#If FACTURACIONELECTRONICA Then
             FacturacionElectronica.Configuracion.ConfiguracionCorreo = New Emailer.ConfiguracionCorreo
             With FacturacionElectronica.Configuracion.ConfiguracionCorreo
                 .BCC = dtr.Item("BCC")
@@ -575,12 +576,14 @@ Module Principal
                 .puerto = dtr.Item("PUERTO")
                 .host = dtr.Item("HOST")
             End With
+#End If
 
         Catch ex As Exception
         End Try
         ' The handlers are registered even if loading the mail settings failed. Exceptions raised
         ' before the send Try (lookups, PDF export, file write) are not caught here and reach
         ' whoever invokes _EnvioCorreo.
+#If FACTURACIONELECTRONICA Then
         VentaDE._EnvioCorreo = Sub(cdc)
                                    Dim logger As LogFE = New LogFE("Envio de Correo de Ventas")
                                    Dim mensajeEnvio As String = ""
@@ -742,6 +745,7 @@ Module Principal
                                         End Try
 
                                     End Sub
+#End If
     End Sub
 
     Public Function GetCorreos(ByVal codCliente As Long) As String

@@ -105,5 +105,19 @@ Module MdBuscador
         End If
         buscador.Dispose()
     End Sub
+
+    ''' <summary>
+    ''' The search that the screens open with F9 or '*': the same dialog and results as
+    ''' Buscar_Tabla. The callers add a flag (1 for the product consults, 0 for the searches whose
+    ''' result they read) and VentasSucursal its second server; the dialog lists the same rows
+    ''' either way.
+    ''' </summary>
+    Public Sub Buscar_TablaF9(ByVal nombre_tabla As String, ByVal nombre_campo_descripcion As String, ByVal nombre_campo_codigo As String, ByVal nombre_campo_numcodigo As String, _
+                            ByVal Titulo_Buscador As String, ByVal sentencia_where As String, ByVal group_by As String, ByVal having As String, _
+                            ByVal opCampo1 As String, ByVal opCampo1Text As String, ByVal opCampo2 As String, ByVal opCampo2Text As String, ByVal opCampo3 As String, ByVal opCampo3Text As String, _
+                            ByVal opCampo4 As String, ByVal opCampo4Text As String, ByVal PrimerasPalabras As String, ByVal opcion As Integer, Optional ByVal servidor As Object = Nothing)
+        Buscar_Tabla(nombre_tabla, nombre_campo_descripcion, nombre_campo_codigo, nombre_campo_numcodigo, Titulo_Buscador, sentencia_where, group_by, having, _
+                     opCampo1, opCampo1Text, opCampo2, opCampo2Text, opCampo3, opCampo3Text, opCampo4, opCampo4Text, PrimerasPalabras)
+    End Sub
 End Module
 End Namespace
