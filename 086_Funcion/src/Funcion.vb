@@ -42,11 +42,11 @@ Partial Public Class Funcion
 
     ''' <summary>
     ''' The highest value of the column plus one, read on the caller's connection before it starts
-    ''' its transaction. An empty table gives 0, which the callers turn into 1.
+    ''' its transaction: the code of the next row. An empty table gives 1.
     ''' </summary>
     Public Function MaximoMas1(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal conexion As SqlConnection) As Long
-        Dim valor As Object = New SqlCommand("SELECT MAX(" & nombre_campo & ") + 1 AS MAXIMO FROM " & nombre_tabla, conexion).ExecuteScalar()
-        If valor Is Nothing OrElse IsDBNull(valor) Then Return 0
+        Dim valor As Object = New SqlCommand("SELECT ISNULL(MAX(" & nombre_campo & "), 0) + 1 AS MAXIMO FROM " & nombre_tabla, conexion).ExecuteScalar()
+        If valor Is Nothing OrElse IsDBNull(valor) Then Return 1
         Return CLng(valor)
     End Function
 

@@ -259,6 +259,7 @@ Partial Class MDIStock2
         Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
         Me.tmrPendientes = New System.Windows.Forms.Timer(Me.components)
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
+        Me.WinPopup1 = New WinPopup.WinPopup()
         Me.MenuLateral.SuspendLayout()
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -1910,6 +1911,20 @@ Partial Class MDIStock2
         Me.PictureBox1.TabIndex = 21
         Me.PictureBox1.TabStop = False
         '
+        'WinPopup1
+        '
+        Me.WinPopup1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.WinPopup1.BackColor = System.Drawing.SystemColors.ActiveCaption
+        Me.WinPopup1.Location = New System.Drawing.Point(980, 670)
+        Me.WinPopup1.Name = "WinPopup1"
+        Me.WinPopup1.Size = New System.Drawing.Size(230, 100)
+        Me.WinPopup1.TabIndex = 22
+        Me.WinPopup1.Visible = False
+        Me.WinPopup1.WinPopupAutoHide = False
+        Me.WinPopup1.WinPopupAutoShow = False
+        Me.WinPopup1.WinPopupGosth = False
+        Me.WinPopup1.WinPopupGosthSpeed = 25
+        '
         'MDIStock2
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -1918,6 +1933,7 @@ Partial Class MDIStock2
         Me.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.BackMaxSize = 1200
         Me.ClientSize = New System.Drawing.Size(1217, 780)
+        Me.Controls.Add(Me.WinPopup1)
         Me.Controls.Add(Me.PictureBox1)
         Me.Controls.Add(Me.MenuLateral)
         Me.Controls.Add(Me.MetroLabel1)

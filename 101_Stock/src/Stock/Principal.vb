@@ -159,6 +159,9 @@ Module Principal
 #Region "Declaracion de funciones"
 
     Sub Main()
+        ' The screens read and write dates and amounts the Spanish way, day first (es-PY).
+        Globalization.CultureInfo.DefaultThreadCurrentCulture = New Globalization.CultureInfo("es-PY")
+        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.DefaultThreadCurrentCulture
         NumSistemas = CStr(2)
         Entrar = 0
         ' The login has to come first, because every loader below filters by EmpCodigo.
