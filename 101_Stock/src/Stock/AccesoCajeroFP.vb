@@ -3,7 +3,7 @@ Imports System.ComponentModel
 Imports System.Xml
 
 Namespace Stock
-Public Class AccesoCajeroFP
+Partial Public Class AccesoCajeroFP
   Inherits System.Windows.Forms.Form
   Private veces As Integer = 1
   Private Acceso As Boolean

@@ -10,7 +10,7 @@ Imports TxtConta.TxtConta
 Imports VisualBasic = Microsoft.VisualBasic
 
 Namespace Stock
-Public Class AccesoSupervisor
+Partial Public Class AccesoSupervisor
 
 	Private veces As Integer = 1
 	Private Acceso As Boolean

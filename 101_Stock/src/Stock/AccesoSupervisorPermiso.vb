@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Reflection
 Imports System.Xml
 Namespace Stock
-Public Class AccesoSupervisorPermiso
+Partial Public Class AccesoSupervisorPermiso
     Inherits System.Windows.Forms.Form
     Dim veces As Integer = 1
     Dim Acceso As Boolean

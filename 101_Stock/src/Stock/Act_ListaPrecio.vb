@@ -1,5 +1,5 @@
 Namespace stock
-Public Class Act_ListaPrecio
+Partial Public Class Act_ListaPrecio
     Inherits System.Windows.Forms.Form
     Private color1 As String
     Private color2 As String

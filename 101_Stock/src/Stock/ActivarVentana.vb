@@ -7,7 +7,7 @@ Namespace stock
 ''' Screen that reactivates a workstation, looked up by IP or machine number, for a given branch.
 ''' Window state and the two gradient colours persist in ElriVo.xml beside the executing assembly.
 ''' </summary>
-Public Class ActivarVentana
+Partial Public Class ActivarVentana
     Inherits System.Windows.Forms.Form
 
     Dim sentFuncion As New Funcion.Funcion

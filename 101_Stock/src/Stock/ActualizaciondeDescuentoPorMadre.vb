@@ -11,7 +11,7 @@ Namespace stock
 ''' optionally limited to a colour range. It shows the affected count and asks for confirmation
 ''' first.
 ''' </summary>
-Public Class ActualizaciondeDescuentoPorMadre
+Partial Public Class ActualizaciondeDescuentoPorMadre
     Private sentMantenimientoPrecio As New sentMantenimientoPrecio.sentMantenimientoPrecio
     Private Funcion As New Funcion.Funcion
     Private sentFuncion As New Funcion.Funcion

@@ -4,7 +4,7 @@ Imports System.ComponentModel
 Imports LaMarvin.Windows.Forms
 Imports sentMantenimientoPrecio
 Namespace stock
-Public Class ActualizaciondeMArcaPorMadre
+Partial Public Class ActualizaciondeMArcaPorMadre
     Dim sentMantenimientoPrecio As New sentMantenimientoPrecio.sentMantenimientoPrecio
     Dim Funcion As New Funcion.Funcion
     Dim sentFuncion As New Funcion.Funcion

@@ -7,7 +7,7 @@ Imports sentMantenimientoPrecio
 Imports System.Xml
 Imports System.IO
 Namespace stock
-Public Class ActualizarPorcentajeDescuento
+Partial Public Class ActualizarPorcentajeDescuento
     Private sentMantenimientoPrecio As New sentMantenimientoPrecio.sentMantenimientoPrecio
     Private Funcion As New Funcion.Funcion
     ''' <summary>

@@ -5,7 +5,7 @@ Namespace Stock
 ''' Filter form for the price-change report. Each Mostrar rebuilds condiciones from the filled
 ''' boxes. Empty boxes add nothing, and a range with one end empty stays open on that side.
 ''' </summary>
-Public Class ActualizarPrecioProductoInforme
+Partial Public Class ActualizarPrecioProductoInforme
     Dim condiciones As String = ""
     ''' <summary>
     ''' Set by DecimalMoneda from the chosen currency and passed to the report.

@@ -2,7 +2,7 @@ Imports System.Drawing.Drawing2D
 Imports System.Xml
 
 Namespace stock
-Public Class ActualizarPrecioVenta
+Partial Public Class ActualizarPrecioVenta
     Private sentMantenimientoPrecio As New sentMantenimientoPrecio.sentMantenimientoPrecio()
     Private Funcion As New Funcion.Funcion()
     ''' <summary>

@@ -7,7 +7,7 @@ Namespace Stock
 ''' Dialog that gathers a company's code, description, tax ID, link and logo into mode, then sends a
 ''' copy of it to the inventory service.
 ''' </summary>
-Public Class AgregarEmpresa
+Partial Public Class AgregarEmpresa
     Public mode As RequestAddEmpresa
     ''' <summary>
     ''' Its token is handed to each InsertarEmpresaAsync call.

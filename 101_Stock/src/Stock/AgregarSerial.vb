@@ -3,7 +3,7 @@ Imports SerialApi250
 Imports System.Threading
 
 Namespace Stock
-Public Class AgregarSerial
+Partial Public Class AgregarSerial
 
     Dim api As SerialApi250.SerialApi250
     Dim modelo As SerialApi250.AddSerialRequest

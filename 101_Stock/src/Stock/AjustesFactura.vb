@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class AjustesFactura
+Partial Public Class AjustesFactura
 
     Dim sentenciaVentas As New SentVentas.Ventas
     Dim codSucursal As Long

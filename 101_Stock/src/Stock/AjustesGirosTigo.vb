@@ -5,7 +5,7 @@ Imports System.Configuration
 Imports System.IO
 Imports System.Xml
 Namespace Stock
-Public Class AjustesGirosTigo
+Partial Public Class AjustesGirosTigo
     Inherits System.Windows.Forms.Form
 
     Private SentTransferencias As New SentTransferencias.Transferencias

@@ -580,12 +580,6 @@ Partial Public Class AjustesNuevo
     End Sub
 #Region " Propiedades de la Pantalla"
 
-    Private EstadoDetalle7 As Integer
-    Private EstadoDetalle8 As Integer
-    Private EstadoDetalle9 As Integer
-    Private EstadoDetalle10 As Integer
-    Private EstadoDetalle11 As Integer
-    Private EstadoDetalle12 As Integer
 
 #End Region
 

@@ -7,7 +7,7 @@ Imports System.ComponentModel
 Imports System.Xml
 
 Namespace stock
-Public Class AnalisisVentas
+Partial Public Class AnalisisVentas
     Inherits System.Windows.Forms.Form
     Dim sentFuncion As New Funcion.Funcion
     Dim sentfuncion2 As New Funcion.Cadenas

@@ -5,7 +5,7 @@ Imports Funcion
 Imports SentCompras
 
 Namespace Stock
-Public Class AnularAutofactura
+Partial Public Class AnularAutofactura
 
     Dim sentFuncion As New Funcion.Funcion
     Dim SentCompras As New SentCompras.Compras

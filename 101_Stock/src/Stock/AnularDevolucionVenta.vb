@@ -5,7 +5,7 @@ Imports System.Threading.Tasks
 Imports System.Xml
 
 Namespace Stock
-Public Class AnularDevolucionVenta
+Partial Public Class AnularDevolucionVenta
     Private sentDevolucion As New SentDevolucion.Devolucion
     Private ZalroRex As New ZalroRex.Cobranzas
     Private codSucursal As Long

@@ -1,7 +1,7 @@
 Option Compare Text
 
 Namespace stock
-Public Class AnularNotaCredito
+Partial Public Class AnularNotaCredito
     Dim sentFuncion As New Funcion.Funcion
     Dim sentVentas As New SentVentas.Ventas
     Dim sentDevolucion As New SentDevolucion.Devolucion

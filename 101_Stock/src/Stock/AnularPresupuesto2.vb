@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports System.Xml
 
 Namespace Stock
-Public Class AnularPresupuesto2
+Partial Public Class AnularPresupuesto2
     Private ReadOnly sentenciaPresupuesto As New SentPresupuesto.Presupuesto
     Private codSucursal As Long
     Private dtDetalle As DataTable

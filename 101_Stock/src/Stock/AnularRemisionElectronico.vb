@@ -12,7 +12,7 @@ Imports EsquemasFacturacionElectronica
 
 
 Namespace Stock
-Public Class AnularRemisionElectronico
+Partial Public Class AnularRemisionElectronico
     Inherits System.Windows.Forms.Form
     Dim sentFuncion As New Funcion.Funcion
     Dim sentVentas As New SentVentas.Ventas

@@ -9,7 +9,7 @@ Imports SentDevolucion.Devolucion
 Imports ZalroRex.Cobranzas
 
 Namespace Stock
-Public Class AnularRemisionVenta
+Partial Public Class AnularRemisionVenta
 
     Dim sentDevolucion As New SentDevolucion.Devolucion
     Dim ZalroRex As New ZalroRex.Cobranzas

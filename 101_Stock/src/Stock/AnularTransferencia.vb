@@ -6,7 +6,7 @@ Imports JalreNix
 Imports System.Xml
 
 Namespace Stock
-Public Class AnularTransferencia
+Partial Public Class AnularTransferencia
 
 
     Dim sentFuncion As New Funcion.Funcion

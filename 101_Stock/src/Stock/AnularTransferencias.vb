@@ -5,7 +5,7 @@ Imports System.Xml
 
 
 Namespace stock
-Public Class AnularTransferencias
+Partial Public Class AnularTransferencias
     Inherits System.Windows.Forms.Form
     Dim sentFuncion As New Funcion.Funcion
     Dim sentVentas As New SentVentas.Ventas

@@ -2,7 +2,7 @@ Imports System.Xml
 Imports System.IO
 
 Namespace Stock
-Public Class AnularVentaElectronica
+Partial Public Class AnularVentaElectronica
 
     Dim sentFuncion As New Funcion.Funcion
     Private sentVentas As New SentVentas.Ventas

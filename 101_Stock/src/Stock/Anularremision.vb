@@ -8,7 +8,7 @@ Imports System.Data
 Imports System.Data.SqlClient
 Imports Emailer
 Namespace Stock
-Public Class AnularRemision
+Partial Public Class AnularRemision
     Inherits System.Windows.Forms.Form
     Private sentFuncion As New Funcion.Funcion
     Private sentVentas As New SentVentas.Ventas

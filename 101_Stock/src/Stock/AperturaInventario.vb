@@ -1,7 +1,7 @@
 Imports System.Math
 Imports System.Drawing.Printing
 Namespace Stock
-Public Class AperturaInventario
+Partial Public Class AperturaInventario
     Inherits System.Windows.Forms.Form
 
     Dim SentAperturaInventario As New SentAperturaInventario.AperturaInventario

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class AutoContableSuc
+Partial Public Class AutoContableSuc
     Inherits System.Windows.Forms.Form
     Dim sentInventario As New QuaneRio.Inventario
     Dim Color1 As String

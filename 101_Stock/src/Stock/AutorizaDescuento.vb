@@ -7,7 +7,7 @@ Imports stock.Principal
 Imports System.Drawing
 
 Namespace stock
-Public Class AutorizaDescuento
+Partial Public Class AutorizaDescuento
     Dim sentFuncion As New Funcion.Funcion
     Dim sentPc As New SentPC.PC
     Dim ann As New Funcion.Sistema

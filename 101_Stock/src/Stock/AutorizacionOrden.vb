@@ -2,7 +2,7 @@ Option Compare Text
 Imports system.Data.SqlClient
 Imports System.Reflection
 Namespace stock
-Public Class AutorizacionOrden
+Partial Public Class AutorizacionOrden
     Inherits System.Windows.Forms.Form
     Dim sentFuncion As New Funcion.Funcion
     Dim sentfuncion2 As New Funcion.Cadenas()

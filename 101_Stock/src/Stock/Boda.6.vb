@@ -9,7 +9,6 @@ Partial Public Class Boda
     Dim PrecioSinIva As Decimal
     Dim canDecimales As Integer
     Public RetornarPrioridad As Integer
-    Dim Sucursal As String
     Private productoDescuento As Boolean
 
     Friend WithEvents cmdNuevo As System.Windows.Forms.Button

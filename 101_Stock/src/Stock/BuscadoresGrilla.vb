@@ -1,7 +1,7 @@
 Imports Funcion.Cadenas
 
 Namespace stock
-Public Class BuscadoresGrilla
+Partial Public Class BuscadoresGrilla
     Inherits System.Windows.Forms.Form
     Dim dtResultado As DataTable
 #Region "Declaracion de Variable"

@@ -6,7 +6,7 @@ Imports System.Data
 Imports System.Drawing
 Imports System.Windows.Forms
 Namespace Stock
-Public Class BuscadoresGrilla_Vital2
+Partial Public Class BuscadoresGrilla_Vital2
     Inherits System.Windows.Forms.Form
     Dim dtResultado As DataTable
     Dim ds As New DataSet

@@ -8,7 +8,7 @@ Imports System.Xml
 
 
 Namespace stock
-Public Class BuscarCod
+Partial Public Class BuscarCod
 
     Dim sentFuncion As New Funcion.Funcion, veces As Integer = 1
     Dim codusu As New Funcion.Funcion(), MDI As New MDIStock()

@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Imports Funcion
 
 Namespace stock
-Public Class ConPlan
+Partial Public Class ConPlan
 
     Dim max As New Funcion.Funcion
     Dim fecha As New Funcion.Funcion

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class Caja
+Partial Public Class Caja
     Private sentenciaCaja As New SentCaja.Caja
     Private sentFuncion As New Funcion.Funcion
     Private ann As New Funcion.Sistema

@@ -2,7 +2,7 @@ Imports Stock.MdBuscador
 Imports Stock.Principal
 Imports SentVentas
 Namespace Stock
-Public Class CambiarDatosFactura
+Partial Public Class CambiarDatosFactura
     Inherits System.Windows.Forms.Form
 
     Dim objVentas As New SentVentas.Ventas

@@ -9,7 +9,7 @@ Imports WinPopup.WinPopup
 Imports Reportes.FormVistaPreliminar
 Imports System.Xml
 Namespace Stock
-Public Class CargaUbicacion
+Partial Public Class CargaUbicacion
     Inherits System.Windows.Forms.Form
 
 #Region " Código generado por el Diseñador de Windows Forms "

@@ -11,7 +11,7 @@ Imports Stock.BD
 Imports Funcion
 
 Namespace Stock
-Public Class CargaUbicacionProducto
+Partial Public Class CargaUbicacionProducto
     Inherits System.Windows.Forms.Form
     Private sentProducto As New SentProducto.Producto
     Private sentcadena As New Funcion.Cadenas

@@ -1,6 +1,6 @@
 Imports WinPopup
 Namespace Stock
-Public Class CargaVale
+Partial Public Class CargaVale
     Dim SentMantenimientoPrecio As New sentMantenimientoPrecio.sentMantenimientoPrecio
     Dim sentApoyoSocial As New SentApoyoSocial.ApoyoSocial
     Dim CargarDatos As Boolean = True

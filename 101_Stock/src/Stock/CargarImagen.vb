@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Drawing
 
 Namespace Stock
-Public Class CargarImagen
+Partial Public Class CargarImagen
 
     Dim SentCompra As New SentCompras.Compras
 

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class ChequesDiferidosPorCliente
+Partial Public Class ChequesDiferidosPorCliente
     Dim i As Integer
     Dim condicion As String = ""
     Dim condicioncliente As String = ""

@@ -10,7 +10,7 @@ Imports Funcion
 Imports SentInventario
 
 Namespace stock
-Public Class CierreInventario
+Partial Public Class CierreInventario
     Inherits System.Windows.Forms.Form
 
     Dim sentFuncion As New Funcion.Funcion

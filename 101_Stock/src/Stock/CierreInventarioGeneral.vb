@@ -3,7 +3,7 @@ Imports System.Xml
 
 
 Namespace Stock
-Public Class CierreInventarioGeneral
+Partial Public Class CierreInventarioGeneral
     Dim sentInventario As New QuaneRio.Inventario
     Dim Color1 As String
     Dim Color2 As String

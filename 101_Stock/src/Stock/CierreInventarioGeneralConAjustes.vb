@@ -6,7 +6,7 @@ Namespace stock
 ''' TextBox2.Tag holds the branch code sent to the close, while TextBox2.Text only shows the branch
 ''' number.
 ''' </summary>
-Public Class CierreInventarioGeneralConAjustes
+Partial Public Class CierreInventarioGeneralConAjustes
 
     Private sentFuncion As New Funcion.Funcion
     Private sentInventario As New SentInventario.Inventario

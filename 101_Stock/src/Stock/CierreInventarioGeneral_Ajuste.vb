@@ -2,7 +2,7 @@ Imports QuaneRio
 Imports Funcion
 
 Namespace Stock
-Public Class CierreInventarioGeneral_Ajuste
+Partial Public Class CierreInventarioGeneral_Ajuste
 
     Private sentFuncion As New Funcion.Funcion
     Private sentInventario As New Inventario_Cierre

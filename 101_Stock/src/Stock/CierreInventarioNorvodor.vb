@@ -3,7 +3,7 @@ Imports Funcion.Funcion
 Imports SentInventarioNorvodor
 
 Namespace Stock
-Public Class CierreInventarioNorvodor
+Partial Public Class CierreInventarioNorvodor
     Dim aperturacierre As New InventarioNorvodor
     Sub New()
 

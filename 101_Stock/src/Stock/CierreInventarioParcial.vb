@@ -2,7 +2,7 @@ Imports MetroFramework.Controls
 Imports System.Data.SqlClient
 
 Namespace stock
-Public Class CierreInventarioParcial
+Partial Public Class CierreInventarioParcial
     Dim sentFuncion As New Funcion.Funcion
     Dim sentInventario As New SentInventario.Inventario
     Dim campo_clave_tablas As String

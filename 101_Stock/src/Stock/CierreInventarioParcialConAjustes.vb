@@ -16,7 +16,7 @@ Namespace stock
 ''' Closes a partial inventory for a branch on a chosen date, posting adjustment entries at the
 ''' latest exchange rates. Window state and colours are saved per user in ElriVo.xml.
 ''' </summary>
-Public Class CierreInventarioParcialConAjustes
+Partial Public Class CierreInventarioParcialConAjustes
     Dim sentFuncion As New Funcion.Funcion
     Dim oInventario As New SentInventario.Inventario
     Dim DesdeDiario, HastaDiario As Long

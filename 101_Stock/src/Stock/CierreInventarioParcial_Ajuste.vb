@@ -10,7 +10,7 @@ Namespace Stock
 ''' Screen that closes a partial count for one branch and date. It books adjustments only within the
 ''' family, line and rubro ranges, valued at the default currency's rate.
 ''' </summary>
-Public Class CierreInventarioParcial_Ajuste
+Partial Public Class CierreInventarioParcial_Ajuste
     Inherits System.Windows.Forms.Form
 
     Dim sentFuncion As New Funcion.Funcion

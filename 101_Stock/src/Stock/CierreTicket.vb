@@ -6,7 +6,7 @@ Imports s = SentCierreTicket.Cierre
 Imports System.Drawing.Printing
 
 Namespace Stock
-Public Class CierreTicket
+Partial Public Class CierreTicket
     Inherits System.Windows.Forms.Form
     Dim Color1, Color2, condicion As String
 

@@ -5,7 +5,7 @@ Imports SentClientes.ClienteDependiente
 Imports Reportes.ClienteDependiente
 
 Namespace Stock
-Public Class ClienteDependiente
+Partial Public Class ClienteDependiente
 
     Public Sub New()
         MyBase.New()

@@ -2,7 +2,7 @@ Imports System.Xml
 Imports System.IO
 
 Namespace Stock
-Public Class ClienteGiros
+Partial Public Class ClienteGiros
     Inherits System.Windows.Forms.Form
     Private Color1 As String
     Private Color2 As String

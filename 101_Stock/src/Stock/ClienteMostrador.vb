@@ -6,7 +6,7 @@ Namespace stock
 ''' Dialog that inserts a counter customer, or updates one found by its code, and reports the result
 ''' to the owning sales form.
 ''' </summary>
-Public Class ClienteMostrador
+Partial Public Class ClienteMostrador
     Inherits System.Windows.Forms.Form
     Dim estado As Integer = 0
     Dim sentFuncion As New Funcion.Funcion

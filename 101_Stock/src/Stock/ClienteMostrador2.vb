@@ -9,7 +9,7 @@ Imports Emailer
 
 
 Namespace Stock
-Public Class ClienteMostrador2
+Partial Public Class ClienteMostrador2
     Private estado As Integer = 0
     Private campo_clave_tablas As Long
     Dim sentFuncion As New Funcion.Funcion

@@ -11,7 +11,7 @@ Namespace Stock
 ''' internal code in Tag and the visible number in Text, and the form closes itself after any save
 ''' attempt.
 ''' </summary>
-Public Class ClienteMostradorFE
+Partial Public Class ClienteMostradorFE
     Dim estado As Integer = 0
     Private campo_clave_tablas As Long
     Dim sentFuncion As New Funcion.Funcion

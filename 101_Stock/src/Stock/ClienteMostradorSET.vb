@@ -8,7 +8,7 @@ Namespace Stock
 ''' and the internal key in Tag. Saving inserts through SentClientes and ends the dialog with OK or
 ''' Cancel.
 ''' </summary>
-Public Class ClienteMostradorSET
+Partial Public Class ClienteMostradorSET
     Inherits System.Windows.Forms.Form
     Private estado As Integer = 0, campo_clave_tablas As Long
     Private sentFuncion As New Funcion.Funcion

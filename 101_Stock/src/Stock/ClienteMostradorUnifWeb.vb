@@ -8,7 +8,7 @@ Imports System.Reflection
 Imports System.Drawing.Drawing2D
 Imports FacturacionElectronica
 Namespace stock
-Public Class ClienteMostradorUnifWeb
+Partial Public Class ClienteMostradorUnifWeb
     Inherits System.Windows.Forms.Form
     Private estado As Integer = 0
     Private sentFuncion As New Funcion.Funcion

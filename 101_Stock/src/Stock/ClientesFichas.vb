@@ -4,7 +4,7 @@ Namespace Stock
 ''' list used for navigation. dtClientes holds the card lines of the current customer shown in
 ''' dgdatos.
 ''' </summary>
-Public Class ClientesFichas
+Partial Public Class ClientesFichas
     Dim sentClientesCtaBancaria As New SentClientesFichas.ClientesFichas
     Dim CargarDatos As Boolean = True
     Dim dtCodigo As DataTable

@@ -1,8 +1,11 @@
 Namespace Stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class CobroClienteAnular
     Inherits System.Windows.Forms.Form
 
 #Region " Código generado por el Diseñador de Windows Forms "
+
+    Private components As System.ComponentModel.IContainer
 
     'NOTA: el Diseñador de Windows Forms requiere el siguiente procedimiento
     'Puede modificarse utilizando el Diseñador de Windows Forms. 

@@ -6,7 +6,7 @@ Imports System.Xml
 Imports System.Reflection
 
 Namespace Stock
-Public Class ColorVehiculos
+Partial Public Class ColorVehiculos
     Inherits System.Windows.Forms.Form
     Dim SentColorVehiculos As New SentColorVehiculos.ColorVehiculos
     Dim CargarDatos As Boolean = True

@@ -2,7 +2,7 @@ Imports LaMarvin.Windows.Forms
 Imports System.Drawing.Drawing2D
 Imports System.Reflection
 Namespace Stock
-Public Class ComisionCliente
+Partial Public Class ComisionCliente
     Dim sentComisionCliente As New SentComisionClientess.ComisionCliente
     Dim color1 As String
     Dim color2 As String

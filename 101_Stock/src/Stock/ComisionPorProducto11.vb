@@ -3,7 +3,7 @@ Imports System.Xml
 Imports System.IO
 
 Namespace Stock
-Public Class ComisionPorProducto11
+Partial Public Class ComisionPorProducto11
 
     ''' <summary>
     ''' Filter fragments built by ArmarCondicion; condicionesdev applies to returns.

@@ -15,7 +15,7 @@ Namespace Stock
 ''' Form for salesperson commission reports. The salesperson range, the date range and the Resumen
 ''' or Detallado option choose which report opens and what goes into it.
 ''' </summary>
-Public Class ComisionPorVendedor
+Partial Public Class ComisionPorVendedor
 	Inherits System.Windows.Forms.Form
 
 	Dim SentInformes As New SentInformes.Informes

@@ -8,7 +8,7 @@ Namespace stock
 ''' text for the credit card commission report. It also loads and saves its window state and
 ''' gradient colours.
 ''' </summary>
-Public Class ComisionTarjeta
+Partial Public Class ComisionTarjeta
     Inherits System.Windows.Forms.Form
 
     Private SentInformes As New SentInformes.Informes

@@ -6,7 +6,7 @@ Imports System.Xml
 Imports System.ComponentModel
 
 Namespace Stock
-Public Class ComisionVendedor
+Partial Public Class ComisionVendedor
     Inherits System.Windows.Forms.Form
     Dim condiciones As String = ""
     Private canDecimales As Integer

@@ -17,7 +17,7 @@ Imports System.IO
 Imports Funcion
 
 Namespace stock
-Public Class ComisionVendedorDescuento
+Partial Public Class ComisionVendedorDescuento
     Inherits System.Windows.Forms.Form
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

@@ -5,7 +5,7 @@ Namespace Stock
 ''' Screen for one branch's monthly sales in one year. The month boxes do not follow their numbers:
 ''' TxtMoneda32 holds January, then TxtMoneda1 through TxtMoneda11 hold February through December.
 ''' </summary>
-Public Class ComparatVenta
+Partial Public Class ComparatVenta
     ''' <summary>
     ''' All reads and writes of the yearly comparison records go through this object.
     ''' </summary>

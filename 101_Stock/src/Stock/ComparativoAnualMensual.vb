@@ -6,7 +6,7 @@ Namespace Stock
 ''' Data-entry form for one amount per month of a branch and year. TxtMoneda1 to TxtMoneda12 hold
 ''' January to December in that order, matching the month labels beside them.
 ''' </summary>
-Public Class ComparativoAnualMensual
+Partial Public Class ComparativoAnualMensual
 
     Private CargarDatos As Boolean = True
     Dim sentFuncion As New Funcion.Funcion

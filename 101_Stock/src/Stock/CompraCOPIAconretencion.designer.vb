@@ -1,4 +1,5 @@
 Namespace Stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CompraCOPIAconretencion
     Inherits System.Windows.Forms.Form
 

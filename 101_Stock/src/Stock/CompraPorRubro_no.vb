@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class CompraPorRubro_no
+Partial Public Class CompraPorRubro_no
 
     ''' <summary>
     ''' The form opens with every field blank and focus on the supplier code.

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class CompraUnidadMedida
+Partial Public Class CompraUnidadMedida
     Inherits System.Windows.Forms.Form
     Public color1 As String
     Public color2 As String

@@ -8,8 +8,6 @@ Namespace stock
 Partial Public Class ComprasRecepcion
     Inherits System.Windows.Forms.Form
 
-    Dim decimales As Integer
-    Dim candecimales As Integer
 
 
 #Region " Windows Form Designer generated code "

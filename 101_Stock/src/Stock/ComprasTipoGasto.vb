@@ -7,7 +7,7 @@ Namespace Stock
 ''' showing it, the caller sets the four totals, modificar, canDecimales, Codigo, codProveedor and
 ''' DtDatos. DialogResult.OK means no difference is left above zero.
 ''' </summary>
-Public Class ComprasTipoGasto
+Partial Public Class ComprasTipoGasto
     Inherits System.Windows.Forms.Form
     Private sentFacturaPagar As New SentFacturaAPagar.FacturaAPagar
     ''' <summary>

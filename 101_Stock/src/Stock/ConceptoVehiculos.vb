@@ -3,7 +3,7 @@ Imports System.Xml
 Imports System.IO
 
 Namespace Stock
-Public Class ConceptoVehiculos
+Partial Public Class ConceptoVehiculos
     Dim SentConceptoVehiculo As New SentConceptoVehiculo.ConceptoVehiculo()
     Dim CargarDatos As Boolean = True
     Dim dtCodigo As DataTable

@@ -6,7 +6,7 @@ Imports MetroFramework.Components
 Imports MetroFramework.Forms
 
 Namespace Stock
-Public Class ConfiguracionDE
+Partial Public Class ConfiguracionDE
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

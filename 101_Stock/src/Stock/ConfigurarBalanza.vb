@@ -1,7 +1,7 @@
 Imports Funcion
 Imports System.IO
 Namespace Stock
-Public Class ConfigurarBalanza
+Partial Public Class ConfigurarBalanza
     Private keyAscii As Integer
     Private color1 As String
     Private color2 As String

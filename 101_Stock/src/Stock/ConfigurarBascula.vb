@@ -5,7 +5,7 @@ Imports System.ComponentModel
 Imports System.IO
 
 Namespace Stock
-Public Class ConfigurarBascula
+Partial Public Class ConfigurarBascula
 
     Private keyAscii As Integer
     Dim color1 As String

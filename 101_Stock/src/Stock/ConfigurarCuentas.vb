@@ -5,7 +5,7 @@ Imports System.Reflection
 Imports System.Xml
 
 Namespace Stock
-Public Class ConfigurarCuentas
+Partial Public Class ConfigurarCuentas
 
 #Region "VARIABLES"
 

@@ -5,7 +5,7 @@ Namespace Stock
 ''' and 0 means nothing chosen. TextBox6 only carries, in its Tag, the key of the configuration row
 ''' being shown.
 ''' </summary>
-Public Class ConfigurarCuentasProceso
+Partial Public Class ConfigurarCuentasProceso
     ''' <summary>
     ''' Data access for the configuration table: loading through DsRecorrerCodigo and
     ''' DsRecorrerDescripcion, saving through Insertar and Modificar.

@@ -4,7 +4,7 @@ Imports System.IO
 Imports System.Xml
 
 Namespace Stock
-Public Class ConfigurarCuentasProceso2
+Partial Public Class ConfigurarCuentasProceso2
     Dim VentasConfig As New SentAjustes.ComprobantesConfig
     Dim Color1 As String
     Dim Color2 As String

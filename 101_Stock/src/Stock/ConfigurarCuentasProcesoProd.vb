@@ -10,7 +10,7 @@ Imports System.ComponentModel
 Imports SentAjustes
 
 Namespace Stock
-Public Class ConfigurarCuentasProcesoProd
+Partial Public Class ConfigurarCuentasProcesoProd
     Dim VentasConfig As New ComprobantesConfig
 
     Private Color1 As String

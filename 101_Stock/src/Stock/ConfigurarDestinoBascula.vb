@@ -5,7 +5,7 @@ Imports System.Threading
 Imports vbWindowsUI
 
 Namespace Stock
-Public Class ConfigurarDestinoBascula
+Partial Public Class ConfigurarDestinoBascula
     Dim keyAscii As Integer
 
     Dim color1 As String

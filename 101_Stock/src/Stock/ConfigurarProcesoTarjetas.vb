@@ -1,6 +1,6 @@
 Imports System.Xml
 Namespace Stock
-Public Class ConfigurarProcesoTarjetas
+Partial Public Class ConfigurarProcesoTarjetas
 
 #Region " Código generado por el Diseñador de Windows Forms "
     Dim VentasConfig As New SentAjustes.ComprobantesConfig

@@ -3,7 +3,7 @@ Namespace Stock
 ''' Keeps the points periods (from, to, amount, points, current flag) for EmpCodigo, and the two
 ''' gradient colours of this form.
 ''' </summary>
-Public Class ConfigurarPuntos
+Partial Public Class ConfigurarPuntos
     ''' <summary>
     ''' All inserts, updates, deletes and list queries of this screen go through this object.
     ''' </summary>

@@ -7,7 +7,7 @@ Imports System.Drawing.Drawing2D
 Imports System.Xml
 
 Namespace stock
-Public Class ConfirmarEntrega
+Partial Public Class ConfirmarEntrega
     Dim sentFuncion As New Funcion.Funcion
     Dim veces As Integer = 1
     Dim Acceso As Boolean

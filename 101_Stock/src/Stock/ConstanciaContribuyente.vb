@@ -2,7 +2,7 @@ Imports Funcion.Funcion
 Imports System.Data.SqlClient
 
 Namespace Stock
-Public Class ConstanciaContribuyente
+Partial Public Class ConstanciaContribuyente
 
     Public nro_concepto As String
     Public fecha_conceto As String

@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Xml
 Imports System.ComponentModel
 Namespace Stock
-Public Class ConsultaESN
+Partial Public Class ConsultaESN
     Private sentconsultar As New sentconsultatpy.ConsultaTPY
     Private dr As SqlClient.SqlDataReader
     Private dtconsultar As DataTable

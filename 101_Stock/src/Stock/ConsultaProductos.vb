@@ -5,7 +5,7 @@ Imports System.Reflection
 Imports System.IO
 
 Namespace stock
-Public Class ConsultaProductos
+Partial Public Class ConsultaProductos
     Inherits System.Windows.Forms.Form
 
     Dim sentFuncion As New Funcion.Funcion

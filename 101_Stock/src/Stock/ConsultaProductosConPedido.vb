@@ -9,7 +9,7 @@ Namespace stock
 ''' Product lookup screen. A valid code in TextBox1 fills the sale price grid, the stock grid, the
 ''' image and the open order box, all keyed on the product code held in TextBox1.Tag.
 ''' </summary>
-Public Class ConsultaProductosConPedido
+Partial Public Class ConsultaProductosConPedido
     Inherits System.Windows.Forms.Form
 
 #Region " Variables "

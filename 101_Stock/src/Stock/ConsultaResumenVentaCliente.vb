@@ -3,7 +3,7 @@ Option Compare Text
 Imports BD
 
 Namespace stock
-Public Class ConsultaResumenVentaCliente
+Partial Public Class ConsultaResumenVentaCliente
     Inherits System.Windows.Forms.Form
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

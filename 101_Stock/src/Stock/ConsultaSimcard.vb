@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
 Namespace Stock
-Public Class ConsultaSimcard
+Partial Public Class ConsultaSimcard
 
 
     Dim sentconsultar As New sentconsultatpy.ConsultaTPY

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class ConsultaTPY
+Partial Public Class ConsultaTPY
 
     Dim sentconsultar As New sentconsultatpy.ConsultaTPY
     Dim dr As SqlClient.SqlDataReader

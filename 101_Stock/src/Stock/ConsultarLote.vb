@@ -4,7 +4,7 @@ Imports System.Xml
 Imports System.ComponentModel
 
 Namespace Stock
-Public Class ConsultarLote
+Partial Public Class ConsultarLote
     Dim Moneda As New sentMonedas.Monedas
     Dim ds1, ds2 As DataSet
     Dim newRow1 As DataRow

@@ -11,7 +11,7 @@ Namespace stock
 ''' Report filter screen. The validated ranges become an SQL fragment in condiciones. Window state
 ''' and gradient colours live in ElriVo.xml.
 ''' </summary>
-Public Class ControlCargaAjustes
+Partial Public Class ControlCargaAjustes
     Inherits System.Windows.Forms.Form
 
     Dim SentInformes As New SentInformes.Informes()

@@ -10,7 +10,7 @@ Namespace Stock
 ''' Filter screen for the donation load control report. It keeps its window state and gradient
 ''' colours in ElriVo.xml between sessions.
 ''' </summary>
-Public Class ControlCargaDonacion
+Partial Public Class ControlCargaDonacion
 
     Private condiciones As String = ""
     Private condicionesresumen As String = ""

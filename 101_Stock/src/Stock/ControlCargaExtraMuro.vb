@@ -1,6 +1,6 @@
 Imports System.Xml
 Namespace Stock
-Public Class ControlCargaExtraMuro
+Partial Public Class ControlCargaExtraMuro
     Dim condiciones As String = ""
     Private canDecimales As Integer
     Dim Color1 As String

@@ -7,7 +7,7 @@ Imports System.IO
 Imports System.Xml
 
 Namespace stock
-Public Class ControlCargaInventario
+Partial Public Class ControlCargaInventario
     Private SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     ''' <summary>

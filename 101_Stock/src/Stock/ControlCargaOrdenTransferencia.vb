@@ -11,7 +11,7 @@ Namespace stock
 ''' Filter window for the transfer-order load check report. Holds the range, date and currency
 ''' inputs and turns them into the SQL condition string in condiciones.
 ''' </summary>
-Public Class ControlCargaOrdenTransferencia
+Partial Public Class ControlCargaOrdenTransferencia
     Inherits System.Windows.Forms.Form
     Private SentInformes As New SentInformes.Informes
     Private sentFuncion As New Funcion.Funcion

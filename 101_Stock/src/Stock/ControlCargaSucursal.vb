@@ -7,7 +7,7 @@ Namespace Stock
 ''' Filter form for the per-branch donation report. Each criterion is a from/to pair of text fields
 ''' whose description labels are filled by lookups.
 ''' </summary>
-Public Class ControlCargaSucursal
+Partial Public Class ControlCargaSucursal
 
     ''' <summary>
     ''' Both strings are rebuilt by ArmarCondicion on every report request.

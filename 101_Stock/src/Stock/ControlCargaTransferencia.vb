@@ -7,7 +7,7 @@ Imports APIShopping.API
 Imports SentInformes
 Imports System.IO
 Namespace stock
-Public Class ControlCargaTransferencia
+Partial Public Class ControlCargaTransferencia
 #Region " Windows Form Designer generated code "
 
     Private SentInformes As New SentInformes.Informes

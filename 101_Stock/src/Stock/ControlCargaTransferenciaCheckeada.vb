@@ -9,7 +9,7 @@ Namespace stock
 ''' opens a lookup, and Escape closes the form. Window state and gradient colours persist in
 ''' ElriVo.xml.
 ''' </summary>
-Public Class ControlCargaTransferenciaCheckeada
+Partial Public Class ControlCargaTransferenciaCheckeada
     Inherits System.Windows.Forms.Form
 
     Private SentInformes As New Informes

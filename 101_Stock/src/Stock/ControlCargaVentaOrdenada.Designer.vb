@@ -1,4 +1,5 @@
 Namespace Stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class ControlCargaVentaOrdenada
     Inherits System.Windows.Forms.Form
 
@@ -30,5 +31,282 @@ Partial Class ControlCargaVentaOrdenada
     Friend WithEvents textbox15 As System.Windows.Forms.TextBox
     Friend WithEvents textbox16 As System.Windows.Forms.TextBox
     Friend WithEvents textbox10 As System.Windows.Forms.TextBox
+
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.ComboBox3 = New vbWindowsUI.FlatComboBox()
+        Me.ComboBox2 = New vbWindowsUI.FlatComboBox()
+        Me.ComboBox1 = New vbWindowsUI.FlatComboBox()
+        Me.cmdLimpiar3 = New System.Windows.Forms.Button()
+        Me.cmdLimpiar2 = New System.Windows.Forms.Button()
+        Me.cmdLimpiar1 = New System.Windows.Forms.Button()
+        Me.Label21 = New System.Windows.Forms.Label()
+        Me.Label33 = New System.Windows.Forms.Label()
+        Me.Label36 = New System.Windows.Forms.Label()
+        Me.Label37 = New System.Windows.Forms.Label()
+        Me.Label40 = New System.Windows.Forms.Label()
+        Me.ComboBox4 = New vbWindowsUI.FlatComboBox()
+        Me.ComboBox5 = New vbWindowsUI.FlatComboBox()
+        Me.CheckBox7 = New vbWindowsUI.FlatCheckBox()
+        Me.CheckBox8 = New vbWindowsUI.FlatCheckBox()
+        Me.cmdLimpiar4 = New System.Windows.Forms.Button()
+        Me.cmdLimpiar5 = New System.Windows.Forms.Button()
+        Me.txtNumSucursalDesde = New System.Windows.Forms.TextBox()
+        Me.txtNumSucursalHasta = New System.Windows.Forms.TextBox()
+        Me.lblDescripSucursalDesde = New System.Windows.Forms.Label()
+        Me.lblDescripSucursalHasta = New System.Windows.Forms.Label()
+        Me.textbox11 = New System.Windows.Forms.TextBox()
+        Me.textbox12 = New System.Windows.Forms.TextBox()
+        Me.textbox13 = New System.Windows.Forms.TextBox()
+        Me.textbox14 = New System.Windows.Forms.TextBox()
+        Me.textbox15 = New System.Windows.Forms.TextBox()
+        Me.textbox16 = New System.Windows.Forms.TextBox()
+        Me.textbox10 = New System.Windows.Forms.TextBox()
+        Me.SuspendLayout()
+        '
+        'ComboBox3
+        '
+        Me.ComboBox3.Location = New System.Drawing.Point(12, 12)
+        Me.ComboBox3.Name = "ComboBox3"
+        Me.ComboBox3.Size = New System.Drawing.Size(120, 22)
+        Me.ComboBox3.TabIndex = 0
+        '
+        'ComboBox2
+        '
+        Me.ComboBox2.Location = New System.Drawing.Point(142, 12)
+        Me.ComboBox2.Name = "ComboBox2"
+        Me.ComboBox2.Size = New System.Drawing.Size(120, 22)
+        Me.ComboBox2.TabIndex = 1
+        '
+        'ComboBox1
+        '
+        Me.ComboBox1.Location = New System.Drawing.Point(272, 12)
+        Me.ComboBox1.Name = "ComboBox1"
+        Me.ComboBox1.Size = New System.Drawing.Size(120, 22)
+        Me.ComboBox1.TabIndex = 2
+        '
+        'cmdLimpiar3
+        '
+        Me.cmdLimpiar3.Location = New System.Drawing.Point(402, 12)
+        Me.cmdLimpiar3.Name = "cmdLimpiar3"
+        Me.cmdLimpiar3.Size = New System.Drawing.Size(120, 22)
+        Me.cmdLimpiar3.TabIndex = 3
+        Me.cmdLimpiar3.Text = "cmdLimpiar3"
+        '
+        'cmdLimpiar2
+        '
+        Me.cmdLimpiar2.Location = New System.Drawing.Point(532, 12)
+        Me.cmdLimpiar2.Name = "cmdLimpiar2"
+        Me.cmdLimpiar2.Size = New System.Drawing.Size(120, 22)
+        Me.cmdLimpiar2.TabIndex = 4
+        Me.cmdLimpiar2.Text = "cmdLimpiar2"
+        '
+        'cmdLimpiar1
+        '
+        Me.cmdLimpiar1.Location = New System.Drawing.Point(662, 12)
+        Me.cmdLimpiar1.Name = "cmdLimpiar1"
+        Me.cmdLimpiar1.Size = New System.Drawing.Size(120, 22)
+        Me.cmdLimpiar1.TabIndex = 5
+        Me.cmdLimpiar1.Text = "cmdLimpiar1"
+        '
+        'Label21
+        '
+        Me.Label21.Location = New System.Drawing.Point(12, 40)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(120, 22)
+        Me.Label21.TabIndex = 6
+        Me.Label21.Text = "Label21"
+        '
+        'Label33
+        '
+        Me.Label33.Location = New System.Drawing.Point(142, 40)
+        Me.Label33.Name = "Label33"
+        Me.Label33.Size = New System.Drawing.Size(120, 22)
+        Me.Label33.TabIndex = 7
+        Me.Label33.Text = "Label33"
+        '
+        'Label36
+        '
+        Me.Label36.Location = New System.Drawing.Point(272, 40)
+        Me.Label36.Name = "Label36"
+        Me.Label36.Size = New System.Drawing.Size(120, 22)
+        Me.Label36.TabIndex = 8
+        Me.Label36.Text = "Label36"
+        '
+        'Label37
+        '
+        Me.Label37.Location = New System.Drawing.Point(402, 40)
+        Me.Label37.Name = "Label37"
+        Me.Label37.Size = New System.Drawing.Size(120, 22)
+        Me.Label37.TabIndex = 9
+        Me.Label37.Text = "Label37"
+        '
+        'Label40
+        '
+        Me.Label40.Location = New System.Drawing.Point(532, 40)
+        Me.Label40.Name = "Label40"
+        Me.Label40.Size = New System.Drawing.Size(120, 22)
+        Me.Label40.TabIndex = 10
+        Me.Label40.Text = "Label40"
+        '
+        'ComboBox4
+        '
+        Me.ComboBox4.Location = New System.Drawing.Point(662, 40)
+        Me.ComboBox4.Name = "ComboBox4"
+        Me.ComboBox4.Size = New System.Drawing.Size(120, 22)
+        Me.ComboBox4.TabIndex = 11
+        '
+        'ComboBox5
+        '
+        Me.ComboBox5.Location = New System.Drawing.Point(12, 68)
+        Me.ComboBox5.Name = "ComboBox5"
+        Me.ComboBox5.Size = New System.Drawing.Size(120, 22)
+        Me.ComboBox5.TabIndex = 12
+        '
+        'CheckBox7
+        '
+        Me.CheckBox7.Location = New System.Drawing.Point(142, 68)
+        Me.CheckBox7.Name = "CheckBox7"
+        Me.CheckBox7.Size = New System.Drawing.Size(120, 22)
+        Me.CheckBox7.TabIndex = 13
+        Me.CheckBox7.Text = "CheckBox7"
+        '
+        'CheckBox8
+        '
+        Me.CheckBox8.Location = New System.Drawing.Point(272, 68)
+        Me.CheckBox8.Name = "CheckBox8"
+        Me.CheckBox8.Size = New System.Drawing.Size(120, 22)
+        Me.CheckBox8.TabIndex = 14
+        Me.CheckBox8.Text = "CheckBox8"
+        '
+        'cmdLimpiar4
+        '
+        Me.cmdLimpiar4.Location = New System.Drawing.Point(402, 68)
+        Me.cmdLimpiar4.Name = "cmdLimpiar4"
+        Me.cmdLimpiar4.Size = New System.Drawing.Size(120, 22)
+        Me.cmdLimpiar4.TabIndex = 15
+        Me.cmdLimpiar4.Text = "cmdLimpiar4"
+        '
+        'cmdLimpiar5
+        '
+        Me.cmdLimpiar5.Location = New System.Drawing.Point(532, 68)
+        Me.cmdLimpiar5.Name = "cmdLimpiar5"
+        Me.cmdLimpiar5.Size = New System.Drawing.Size(120, 22)
+        Me.cmdLimpiar5.TabIndex = 16
+        Me.cmdLimpiar5.Text = "cmdLimpiar5"
+        '
+        'txtNumSucursalDesde
+        '
+        Me.txtNumSucursalDesde.Location = New System.Drawing.Point(662, 68)
+        Me.txtNumSucursalDesde.Name = "txtNumSucursalDesde"
+        Me.txtNumSucursalDesde.Size = New System.Drawing.Size(120, 22)
+        Me.txtNumSucursalDesde.TabIndex = 17
+        '
+        'txtNumSucursalHasta
+        '
+        Me.txtNumSucursalHasta.Location = New System.Drawing.Point(12, 96)
+        Me.txtNumSucursalHasta.Name = "txtNumSucursalHasta"
+        Me.txtNumSucursalHasta.Size = New System.Drawing.Size(120, 22)
+        Me.txtNumSucursalHasta.TabIndex = 18
+        '
+        'lblDescripSucursalDesde
+        '
+        Me.lblDescripSucursalDesde.Location = New System.Drawing.Point(142, 96)
+        Me.lblDescripSucursalDesde.Name = "lblDescripSucursalDesde"
+        Me.lblDescripSucursalDesde.Size = New System.Drawing.Size(120, 22)
+        Me.lblDescripSucursalDesde.TabIndex = 19
+        Me.lblDescripSucursalDesde.Text = "lblDescripSucursalDesde"
+        '
+        'lblDescripSucursalHasta
+        '
+        Me.lblDescripSucursalHasta.Location = New System.Drawing.Point(272, 96)
+        Me.lblDescripSucursalHasta.Name = "lblDescripSucursalHasta"
+        Me.lblDescripSucursalHasta.Size = New System.Drawing.Size(120, 22)
+        Me.lblDescripSucursalHasta.TabIndex = 20
+        Me.lblDescripSucursalHasta.Text = "lblDescripSucursalHasta"
+        '
+        'textbox11
+        '
+        Me.textbox11.Location = New System.Drawing.Point(402, 96)
+        Me.textbox11.Name = "textbox11"
+        Me.textbox11.Size = New System.Drawing.Size(120, 22)
+        Me.textbox11.TabIndex = 21
+        '
+        'textbox12
+        '
+        Me.textbox12.Location = New System.Drawing.Point(532, 96)
+        Me.textbox12.Name = "textbox12"
+        Me.textbox12.Size = New System.Drawing.Size(120, 22)
+        Me.textbox12.TabIndex = 22
+        '
+        'textbox13
+        '
+        Me.textbox13.Location = New System.Drawing.Point(662, 96)
+        Me.textbox13.Name = "textbox13"
+        Me.textbox13.Size = New System.Drawing.Size(120, 22)
+        Me.textbox13.TabIndex = 23
+        '
+        'textbox14
+        '
+        Me.textbox14.Location = New System.Drawing.Point(12, 124)
+        Me.textbox14.Name = "textbox14"
+        Me.textbox14.Size = New System.Drawing.Size(120, 22)
+        Me.textbox14.TabIndex = 24
+        '
+        'textbox15
+        '
+        Me.textbox15.Location = New System.Drawing.Point(142, 124)
+        Me.textbox15.Name = "textbox15"
+        Me.textbox15.Size = New System.Drawing.Size(120, 22)
+        Me.textbox15.TabIndex = 25
+        '
+        'textbox16
+        '
+        Me.textbox16.Location = New System.Drawing.Point(272, 124)
+        Me.textbox16.Name = "textbox16"
+        Me.textbox16.Size = New System.Drawing.Size(120, 22)
+        Me.textbox16.TabIndex = 26
+        '
+        'textbox10
+        '
+        Me.textbox10.Location = New System.Drawing.Point(402, 124)
+        Me.textbox10.Name = "textbox10"
+        Me.textbox10.Size = New System.Drawing.Size(120, 22)
+        Me.textbox10.TabIndex = 27
+        '
+        'controlcargaventaordenada
+        '
+        Me.ClientSize = New System.Drawing.Size(792, 206)
+        Me.Controls.Add(Me.ComboBox3)
+        Me.Controls.Add(Me.ComboBox2)
+        Me.Controls.Add(Me.ComboBox1)
+        Me.Controls.Add(Me.cmdLimpiar3)
+        Me.Controls.Add(Me.cmdLimpiar2)
+        Me.Controls.Add(Me.cmdLimpiar1)
+        Me.Controls.Add(Me.Label21)
+        Me.Controls.Add(Me.Label33)
+        Me.Controls.Add(Me.Label36)
+        Me.Controls.Add(Me.Label37)
+        Me.Controls.Add(Me.Label40)
+        Me.Controls.Add(Me.ComboBox4)
+        Me.Controls.Add(Me.ComboBox5)
+        Me.Controls.Add(Me.CheckBox7)
+        Me.Controls.Add(Me.CheckBox8)
+        Me.Controls.Add(Me.cmdLimpiar4)
+        Me.Controls.Add(Me.cmdLimpiar5)
+        Me.Controls.Add(Me.txtNumSucursalDesde)
+        Me.Controls.Add(Me.txtNumSucursalHasta)
+        Me.Controls.Add(Me.lblDescripSucursalDesde)
+        Me.Controls.Add(Me.lblDescripSucursalHasta)
+        Me.Controls.Add(Me.textbox11)
+        Me.Controls.Add(Me.textbox12)
+        Me.Controls.Add(Me.textbox13)
+        Me.Controls.Add(Me.textbox14)
+        Me.Controls.Add(Me.textbox15)
+        Me.Controls.Add(Me.textbox16)
+        Me.Controls.Add(Me.textbox10)
+        Me.Name = "ControlCargaVentaOrdenada"
+        Me.Text = "ControlCargaVentaOrdenada"
+        Me.ResumeLayout(False)
+    End Sub
 End Class
 End Namespace

@@ -9,7 +9,7 @@ Imports System.Drawing
 Imports Reportes
 
 Namespace Stock
-Public Class ControlChequesClientes
+Partial Public Class ControlChequesClientes
     Dim condiciones As String = ""
     Dim condiciones2 As String = ""
     Dim canDecimales As Integer

@@ -7,7 +7,7 @@ Namespace Stock
 ''' <summary>
 ''' Both partial declarations of this class must inherit the same base, Form.
 ''' </summary>
-Public Class ControlExistenciaSucursal
+Partial Public Class ControlExistenciaSucursal
     Inherits System.Windows.Forms.Form
 #Region "Declaraciones Variables"
     Dim SentSucursal As New SentSucursal.Sucursal

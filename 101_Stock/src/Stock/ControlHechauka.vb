@@ -4,7 +4,7 @@ Namespace Stock
 ''' missing on either side and the differences in totals go to a text file in the application
 ''' folder, which is then opened in Notepad.
 ''' </summary>
-Public Class ControlHechauka
+Partial Public Class ControlHechauka
 
     Private SentOrdenTrabajo As New SentOTFennobex.Orden
     Private Clientes As New SentClientes.Clientes

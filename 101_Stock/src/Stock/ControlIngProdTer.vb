@@ -8,7 +8,7 @@ Imports APIShopping
 Imports System.Data.SqlClient
 
 Namespace stock
-Public Class ControlIngProdTer
+Partial Public Class ControlIngProdTer
     Dim SentInformes As New Informes
     Dim sentFuncion As New Funcion.Funcion
     Dim condicionesCobranza, condicionesPendiente, condicionesContado, Condiciones, Color1, Color2 As String

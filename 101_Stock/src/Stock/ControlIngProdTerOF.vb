@@ -1,6 +1,6 @@
 Imports System.Xml
 Namespace stock
-Public Class ControlIngProdTerOF
+Partial Public Class ControlIngProdTerOF
     Private SentInformes As New SentInformes.Informes
     Private sentFuncion As New Funcion.Funcion
     Dim condicionesCobranza As String

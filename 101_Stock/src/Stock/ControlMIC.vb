@@ -6,7 +6,7 @@ Imports System.ComponentModel
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 Namespace stock
-Public Class ControlMIC
+Partial Public Class ControlMIC
     Private Funcion As Funcion.Funcion = New Funcion.Funcion
     Private Informes As SentInformes.Informes = New SentInformes.Informes
     Private condiciones As String = ""

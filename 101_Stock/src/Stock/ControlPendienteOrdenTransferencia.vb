@@ -1,6 +1,6 @@
 Option Compare Text
 Namespace stock
-Public Class ControlPendienteOrdenTransferencia
+Partial Public Class ControlPendienteOrdenTransferencia
     Private Sub cmdLimpiar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLimpiar.Click
         Call Limpiar()
     End Sub

@@ -1,5 +1,5 @@
 Namespace stock
-Public Class ControlTarjetas
+Partial Public Class ControlTarjetas
     '************************* Variables Globales **************************
     Dim SentInformes As New Global.SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion()

@@ -5,7 +5,7 @@ Namespace stock
 ''' Lists delivery-note sales by date, customer, seller and expedition point. It converts the ticked
 ''' ones into this machine's electronic sequence, sends them, and can print them.
 ''' </summary>
-Public Class ConversionFactElec
+Partial Public Class ConversionFactElec
 
     Dim condiciones As String = ""
     Dim dtFacturas As DataTable

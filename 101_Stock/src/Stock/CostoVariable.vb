@@ -9,7 +9,7 @@ Imports WinPopup
 Imports MetroFramework.Forms
 
 Namespace Stock
-Public Class CostoVariable
+Partial Public Class CostoVariable
     ''' <summary>
     ''' Data-access object behind every read and write on this screen. The field name matches the
     ''' imported namespace, so the field is used wherever the short name appears inside this class.

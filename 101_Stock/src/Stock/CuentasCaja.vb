@@ -13,7 +13,7 @@ Namespace stock
 ''' Edits the mapping of an account number, per branch and payment method, to a ledger account. ds
 ''' drives navigation, DsMover holds the detail of the current record, and dtCarga feeds the grid.
 ''' </summary>
-Public Class CuentasCaja
+Partial Public Class CuentasCaja
     Inherits System.Windows.Forms.Form
     Dim sentFuncion As New Funcion.Funcion
     Dim SentCuentasCaja As New SentCuentasCaja.CuentasCaja

@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Reflection
 Imports System.Xml
 Namespace stock
-Public Class CuentasSucursales
+Partial Public Class CuentasSucursales
     Private sentFuncion As New Funcion.Funcion
     Private sentCuentasSucursales As New SentCuentasSucursales.CuentasSucursales
     Private sentVentas As New SentVentas.Ventas

@@ -5,7 +5,6 @@ Namespace stock
 Partial Public Class DebitosProveedores
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents mydatagrid2 As System.Windows.Forms.DataGrid
 
     Dim sentFuncion As New Funcion.Funcion
     Dim sentfuncion2 As New Funcion.Cadenas

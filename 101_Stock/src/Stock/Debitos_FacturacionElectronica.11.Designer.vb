@@ -859,5 +859,509 @@ Partial Class Debitos_FacturacionElectronica
 
     End Sub
 
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponentPart5()
+        '
+        'dgdetallemora
+        '
+        Me.dgdetallemora.Location = New System.Drawing.Point(6, 16)
+        Me.dgdetallemora.Name = "dgdetallemora"
+        '
+        'txtdescripcionmora
+        '
+        Me.txtdescripcionmora.Location = New System.Drawing.Point(76, 16)
+        Me.txtdescripcionmora.Name = "txtdescripcionmora"
+        '
+        'txtcodigomora
+        '
+        Me.txtcodigomora.Location = New System.Drawing.Point(146, 16)
+        Me.txtcodigomora.Name = "txtcodigomora"
+        '
+        'Label170
+        '
+        Me.Label170.Location = New System.Drawing.Point(216, 16)
+        Me.Label170.Name = "Label170"
+        '
+        'Label169
+        '
+        Me.Label169.Location = New System.Drawing.Point(286, 16)
+        Me.Label169.Name = "Label169"
+        '
+        'Label168
+        '
+        Me.Label168.Location = New System.Drawing.Point(356, 16)
+        Me.Label168.Name = "Label168"
+        '
+        'Label167
+        '
+        Me.Label167.Location = New System.Drawing.Point(6, 40)
+        Me.Label167.Name = "Label167"
+        '
+        'Label166
+        '
+        Me.Label166.Location = New System.Drawing.Point(76, 40)
+        Me.Label166.Name = "Label166"
+        '
+        'Label165
+        '
+        Me.Label165.Location = New System.Drawing.Point(146, 40)
+        Me.Label165.Name = "Label165"
+        '
+        'TxtMoneda197
+        '
+        Me.TxtMoneda197.Location = New System.Drawing.Point(6, 16)
+        Me.TxtMoneda197.Name = "TxtMoneda197"
+        '
+        'TxtMoneda198
+        '
+        Me.TxtMoneda198.Location = New System.Drawing.Point(76, 16)
+        Me.TxtMoneda198.Name = "TxtMoneda198"
+        '
+        'TxtMoneda199
+        '
+        Me.TxtMoneda199.Location = New System.Drawing.Point(146, 16)
+        Me.TxtMoneda199.Name = "TxtMoneda199"
+        '
+        'TxtMoneda200
+        '
+        Me.TxtMoneda200.Location = New System.Drawing.Point(216, 16)
+        Me.TxtMoneda200.Name = "TxtMoneda200"
+        '
+        'TxtMoneda201
+        '
+        Me.TxtMoneda201.Location = New System.Drawing.Point(286, 16)
+        Me.TxtMoneda201.Name = "TxtMoneda201"
+        '
+        'TxtMoneda202
+        '
+        Me.TxtMoneda202.Location = New System.Drawing.Point(356, 16)
+        Me.TxtMoneda202.Name = "TxtMoneda202"
+        '
+        'TxtMoneda203
+        '
+        Me.TxtMoneda203.Location = New System.Drawing.Point(6, 40)
+        Me.TxtMoneda203.Name = "TxtMoneda203"
+        '
+        'TxtMoneda204
+        '
+        Me.TxtMoneda204.Location = New System.Drawing.Point(76, 40)
+        Me.TxtMoneda204.Name = "TxtMoneda204"
+        '
+        'TxtMoneda189
+        '
+        Me.TxtMoneda189.Location = New System.Drawing.Point(146, 40)
+        Me.TxtMoneda189.Name = "TxtMoneda189"
+        '
+        'TxtMoneda190
+        '
+        Me.TxtMoneda190.Location = New System.Drawing.Point(216, 40)
+        Me.TxtMoneda190.Name = "TxtMoneda190"
+        '
+        'TxtMoneda191
+        '
+        Me.TxtMoneda191.Location = New System.Drawing.Point(286, 40)
+        Me.TxtMoneda191.Name = "TxtMoneda191"
+        '
+        'TxtMoneda192
+        '
+        Me.TxtMoneda192.Location = New System.Drawing.Point(356, 40)
+        Me.TxtMoneda192.Name = "TxtMoneda192"
+        '
+        'TxtMoneda193
+        '
+        Me.TxtMoneda193.Location = New System.Drawing.Point(6, 64)
+        Me.TxtMoneda193.Name = "TxtMoneda193"
+        '
+        'TxtMoneda194
+        '
+        Me.TxtMoneda194.Location = New System.Drawing.Point(76, 64)
+        Me.TxtMoneda194.Name = "TxtMoneda194"
+        '
+        'TxtMoneda195
+        '
+        Me.TxtMoneda195.Location = New System.Drawing.Point(146, 64)
+        Me.TxtMoneda195.Name = "TxtMoneda195"
+        '
+        'TxtMoneda196
+        '
+        Me.TxtMoneda196.Location = New System.Drawing.Point(216, 64)
+        Me.TxtMoneda196.Name = "TxtMoneda196"
+        '
+        'TxtMoneda153
+        '
+        Me.TxtMoneda153.Location = New System.Drawing.Point(286, 64)
+        Me.TxtMoneda153.Name = "TxtMoneda153"
+        '
+        'TxtMoneda183
+        '
+        Me.TxtMoneda183.Location = New System.Drawing.Point(356, 64)
+        Me.TxtMoneda183.Name = "TxtMoneda183"
+        '
+        'TxtMoneda184
+        '
+        Me.TxtMoneda184.Location = New System.Drawing.Point(6, 88)
+        Me.TxtMoneda184.Name = "TxtMoneda184"
+        '
+        'TxtMoneda185
+        '
+        Me.TxtMoneda185.Location = New System.Drawing.Point(76, 88)
+        Me.TxtMoneda185.Name = "TxtMoneda185"
+        '
+        'TxtMoneda186
+        '
+        Me.TxtMoneda186.Location = New System.Drawing.Point(146, 88)
+        Me.TxtMoneda186.Name = "TxtMoneda186"
+        '
+        'TxtMoneda187
+        '
+        Me.TxtMoneda187.Location = New System.Drawing.Point(216, 88)
+        Me.TxtMoneda187.Name = "TxtMoneda187"
+        '
+        'TxtMoneda188
+        '
+        Me.TxtMoneda188.Location = New System.Drawing.Point(286, 88)
+        Me.TxtMoneda188.Name = "TxtMoneda188"
+        '
+        'TxtMoneda145
+        '
+        Me.TxtMoneda145.Location = New System.Drawing.Point(356, 88)
+        Me.TxtMoneda145.Name = "TxtMoneda145"
+        '
+        'Label161
+        '
+        Me.Label161.Location = New System.Drawing.Point(6, 112)
+        Me.Label161.Name = "Label161"
+        '
+        'Label155
+        '
+        Me.Label155.Location = New System.Drawing.Point(76, 112)
+        Me.Label155.Name = "Label155"
+        '
+        'Label160
+        '
+        Me.Label160.Location = New System.Drawing.Point(146, 112)
+        Me.Label160.Name = "Label160"
+        '
+        'Label159
+        '
+        Me.Label159.Location = New System.Drawing.Point(216, 112)
+        Me.Label159.Name = "Label159"
+        '
+        'TxtMoneda61
+        '
+        Me.TxtMoneda61.Location = New System.Drawing.Point(286, 112)
+        Me.TxtMoneda61.Name = "TxtMoneda61"
+        '
+        'Label158
+        '
+        Me.Label158.Location = New System.Drawing.Point(356, 112)
+        Me.Label158.Name = "Label158"
+        '
+        'Label157
+        '
+        Me.Label157.Location = New System.Drawing.Point(6, 136)
+        Me.Label157.Name = "Label157"
+        '
+        'Label156
+        '
+        Me.Label156.Location = New System.Drawing.Point(76, 136)
+        Me.Label156.Name = "Label156"
+        '
+        'TxtMoneda181
+        '
+        Me.TxtMoneda181.Location = New System.Drawing.Point(146, 136)
+        Me.TxtMoneda181.Name = "TxtMoneda181"
+        '
+        'Label154
+        '
+        Me.Label154.Location = New System.Drawing.Point(216, 136)
+        Me.Label154.Name = "Label154"
+        '
+        'TxtMoneda182
+        '
+        Me.TxtMoneda182.Location = New System.Drawing.Point(286, 136)
+        Me.TxtMoneda182.Name = "TxtMoneda182"
+        '
+        'TxtMoneda179
+        '
+        Me.TxtMoneda179.Location = New System.Drawing.Point(356, 136)
+        Me.TxtMoneda179.Name = "TxtMoneda179"
+        '
+        'Label153
+        '
+        Me.Label153.Location = New System.Drawing.Point(6, 160)
+        Me.Label153.Name = "Label153"
+        '
+        'TxtMoneda180
+        '
+        Me.TxtMoneda180.Location = New System.Drawing.Point(76, 160)
+        Me.TxtMoneda180.Name = "TxtMoneda180"
+        '
+        'TxtMoneda156
+        '
+        Me.TxtMoneda156.Location = New System.Drawing.Point(146, 160)
+        Me.TxtMoneda156.Name = "TxtMoneda156"
+        '
+        'Label152
+        '
+        Me.Label152.Location = New System.Drawing.Point(216, 160)
+        Me.Label152.Name = "Label152"
+        '
+        'TxtMoneda157
+        '
+        Me.TxtMoneda157.Location = New System.Drawing.Point(286, 160)
+        Me.TxtMoneda157.Name = "TxtMoneda157"
+        '
+        'TxtMoneda154
+        '
+        Me.TxtMoneda154.Location = New System.Drawing.Point(356, 160)
+        Me.TxtMoneda154.Name = "TxtMoneda154"
+        '
+        'Label151
+        '
+        Me.Label151.Location = New System.Drawing.Point(6, 184)
+        Me.Label151.Name = "Label151"
+        '
+        'TxtMoneda155
+        '
+        Me.TxtMoneda155.Location = New System.Drawing.Point(76, 184)
+        Me.TxtMoneda155.Name = "TxtMoneda155"
+        '
+        'TxtMoneda172
+        '
+        Me.TxtMoneda172.Location = New System.Drawing.Point(146, 184)
+        Me.TxtMoneda172.Name = "TxtMoneda172"
+        '
+        'TxtMoneda173
+        '
+        Me.TxtMoneda173.Location = New System.Drawing.Point(216, 184)
+        Me.TxtMoneda173.Name = "TxtMoneda173"
+        '
+        'TxtMoneda174
+        '
+        Me.TxtMoneda174.Location = New System.Drawing.Point(286, 184)
+        Me.TxtMoneda174.Name = "TxtMoneda174"
+        '
+        'TxtMoneda175
+        '
+        Me.TxtMoneda175.Location = New System.Drawing.Point(356, 184)
+        Me.TxtMoneda175.Name = "TxtMoneda175"
+        '
+        'TxtMoneda176
+        '
+        Me.TxtMoneda176.Location = New System.Drawing.Point(6, 208)
+        Me.TxtMoneda176.Name = "TxtMoneda176"
+        '
+        'TxtMoneda177
+        '
+        Me.TxtMoneda177.Location = New System.Drawing.Point(76, 208)
+        Me.TxtMoneda177.Name = "TxtMoneda177"
+        '
+        'TxtMoneda178
+        '
+        Me.TxtMoneda178.Location = New System.Drawing.Point(146, 208)
+        Me.TxtMoneda178.Name = "TxtMoneda178"
+        '
+        'TxtMoneda165
+        '
+        Me.TxtMoneda165.Location = New System.Drawing.Point(216, 208)
+        Me.TxtMoneda165.Name = "TxtMoneda165"
+        '
+        'TxtMoneda166
+        '
+        Me.TxtMoneda166.Location = New System.Drawing.Point(286, 208)
+        Me.TxtMoneda166.Name = "TxtMoneda166"
+        '
+        'TxtMoneda167
+        '
+        Me.TxtMoneda167.Location = New System.Drawing.Point(356, 208)
+        Me.TxtMoneda167.Name = "TxtMoneda167"
+        '
+        'TxtMoneda168
+        '
+        Me.TxtMoneda168.Location = New System.Drawing.Point(6, 232)
+        Me.TxtMoneda168.Name = "TxtMoneda168"
+        '
+        'TxtMoneda169
+        '
+        Me.TxtMoneda169.Location = New System.Drawing.Point(76, 232)
+        Me.TxtMoneda169.Name = "TxtMoneda169"
+        '
+        'TxtMoneda170
+        '
+        Me.TxtMoneda170.Location = New System.Drawing.Point(146, 232)
+        Me.TxtMoneda170.Name = "TxtMoneda170"
+        '
+        'TxtMoneda171
+        '
+        Me.TxtMoneda171.Location = New System.Drawing.Point(216, 232)
+        Me.TxtMoneda171.Name = "TxtMoneda171"
+        '
+        'TxtMoneda158
+        '
+        Me.TxtMoneda158.Location = New System.Drawing.Point(286, 232)
+        Me.TxtMoneda158.Name = "TxtMoneda158"
+        '
+        'TxtMoneda159
+        '
+        Me.TxtMoneda159.Location = New System.Drawing.Point(356, 232)
+        Me.TxtMoneda159.Name = "TxtMoneda159"
+        '
+        'TxtMoneda160
+        '
+        Me.TxtMoneda160.Location = New System.Drawing.Point(6, 256)
+        Me.TxtMoneda160.Name = "TxtMoneda160"
+        '
+        'TxtMoneda161
+        '
+        Me.TxtMoneda161.Location = New System.Drawing.Point(76, 256)
+        Me.TxtMoneda161.Name = "TxtMoneda161"
+        '
+        'TxtMoneda162
+        '
+        Me.TxtMoneda162.Location = New System.Drawing.Point(146, 256)
+        Me.TxtMoneda162.Name = "TxtMoneda162"
+        '
+        'TxtMoneda163
+        '
+        Me.TxtMoneda163.Location = New System.Drawing.Point(216, 256)
+        Me.TxtMoneda163.Name = "TxtMoneda163"
+        '
+        'TxtMoneda164
+        '
+        Me.TxtMoneda164.Location = New System.Drawing.Point(286, 256)
+        Me.TxtMoneda164.Name = "TxtMoneda164"
+        '
+        'TxtMoneda151
+        '
+        Me.TxtMoneda151.Location = New System.Drawing.Point(356, 256)
+        Me.TxtMoneda151.Name = "TxtMoneda151"
+        '
+        'Label134
+        '
+        Me.Label134.Location = New System.Drawing.Point(6, 280)
+        Me.Label134.Name = "Label134"
+        '
+        'TxtMoneda152
+        '
+        Me.TxtMoneda152.Location = New System.Drawing.Point(76, 280)
+        Me.TxtMoneda152.Name = "TxtMoneda152"
+        '
+        'TxtMoneda149
+        '
+        Me.TxtMoneda149.Location = New System.Drawing.Point(146, 280)
+        Me.TxtMoneda149.Name = "TxtMoneda149"
+        '
+        'TxtMoneda150
+        '
+        Me.TxtMoneda150.Location = New System.Drawing.Point(216, 280)
+        Me.TxtMoneda150.Name = "TxtMoneda150"
+        '
+        'TxtMoneda147
+        '
+        Me.TxtMoneda147.Location = New System.Drawing.Point(286, 280)
+        Me.TxtMoneda147.Name = "TxtMoneda147"
+        '
+        'TxtMoneda148
+        '
+        Me.TxtMoneda148.Location = New System.Drawing.Point(356, 280)
+        Me.TxtMoneda148.Name = "TxtMoneda148"
+        '
+        'TxtMoneda146
+        '
+        Me.TxtMoneda146.Location = New System.Drawing.Point(6, 304)
+        Me.TxtMoneda146.Name = "TxtMoneda146"
+        '
+        'Label130
+        '
+        Me.Label130.Location = New System.Drawing.Point(76, 304)
+        Me.Label130.Name = "Label130"
+        '
+        'Label129
+        '
+        Me.Label129.Location = New System.Drawing.Point(146, 304)
+        Me.Label129.Name = "Label129"
+        '
+        'Label128
+        '
+        Me.Label128.Location = New System.Drawing.Point(216, 304)
+        Me.Label128.Name = "Label128"
+        '
+        'TxtMoneda137
+        '
+        Me.TxtMoneda137.Location = New System.Drawing.Point(286, 304)
+        Me.TxtMoneda137.Name = "TxtMoneda137"
+        '
+        'TxtMoneda138
+        '
+        Me.TxtMoneda138.Location = New System.Drawing.Point(356, 304)
+        Me.TxtMoneda138.Name = "TxtMoneda138"
+        '
+        'TxtMoneda139
+        '
+        Me.TxtMoneda139.Location = New System.Drawing.Point(6, 328)
+        Me.TxtMoneda139.Name = "TxtMoneda139"
+        '
+        'TxtMoneda140
+        '
+        Me.TxtMoneda140.Location = New System.Drawing.Point(76, 328)
+        Me.TxtMoneda140.Name = "TxtMoneda140"
+        '
+        'TxtMoneda141
+        '
+        Me.TxtMoneda141.Location = New System.Drawing.Point(146, 328)
+        Me.TxtMoneda141.Name = "TxtMoneda141"
+        '
+        'TxtMoneda142
+        '
+        Me.TxtMoneda142.Location = New System.Drawing.Point(216, 328)
+        Me.TxtMoneda142.Name = "TxtMoneda142"
+        '
+        'TxtMoneda143
+        '
+        Me.TxtMoneda143.Location = New System.Drawing.Point(286, 328)
+        Me.TxtMoneda143.Name = "TxtMoneda143"
+        '
+        'TxtMoneda144
+        '
+        Me.TxtMoneda144.Location = New System.Drawing.Point(356, 328)
+        Me.TxtMoneda144.Name = "TxtMoneda144"
+        '
+        'TxtMoneda129
+        '
+        Me.TxtMoneda129.Location = New System.Drawing.Point(6, 352)
+        Me.TxtMoneda129.Name = "TxtMoneda129"
+        '
+        'TxtMoneda130
+        '
+        Me.TxtMoneda130.Location = New System.Drawing.Point(76, 352)
+        Me.TxtMoneda130.Name = "TxtMoneda130"
+        '
+        'TxtMoneda131
+        '
+        Me.TxtMoneda131.Location = New System.Drawing.Point(146, 352)
+        Me.TxtMoneda131.Name = "TxtMoneda131"
+        '
+        'TxtMoneda132
+        '
+        Me.TxtMoneda132.Location = New System.Drawing.Point(216, 352)
+        Me.TxtMoneda132.Name = "TxtMoneda132"
+        '
+        'TxtMoneda133
+        '
+        Me.TxtMoneda133.Location = New System.Drawing.Point(286, 352)
+        Me.TxtMoneda133.Name = "TxtMoneda133"
+        '
+        'TxtMoneda134
+        '
+        Me.TxtMoneda134.Location = New System.Drawing.Point(356, 352)
+        Me.TxtMoneda134.Name = "TxtMoneda134"
+        '
+        'TxtMoneda135
+        '
+        Me.TxtMoneda135.Location = New System.Drawing.Point(6, 376)
+        Me.TxtMoneda135.Name = "TxtMoneda135"
+    End Sub
+
 End Class
 End Namespace

@@ -5,7 +5,7 @@ Imports System.Data
 Imports Funcion.Funcion
 
 Namespace Stock
-Public Class DepositoErroresControlador
+Partial Public Class DepositoErroresControlador
     Inherits System.Windows.Forms.Form
     Public color1, color2 As Color
     Public fechaMinima As Date

@@ -2,7 +2,7 @@ Imports WinPopup.WinPopup
 Imports SentProducto
 
 Namespace Stock
-Public Class DepurarProductos
+Partial Public Class DepurarProductos
     Inherits System.Windows.Forms.Form
     Private SentProducto As New Producto
     Private dtDetalle As DataTable

@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Xml
 
 Namespace stock
-Public Class DescuentoProducto
+Partial Public Class DescuentoProducto
 
     Dim SentDescuentoProducto As New SentDescuentoProducto.DescuentoProducto
     Dim sentFuncion As New Funcion.Funcion

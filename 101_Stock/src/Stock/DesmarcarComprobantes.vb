@@ -9,7 +9,7 @@ Imports Funcion.ComboEfectos
 Imports SentVentas.Ventas
 Imports SentSaldoCliente.SaldoCliente
 Namespace stock
-Public Class DesmarcarComprobantes
+Partial Public Class DesmarcarComprobantes
     Inherits System.Windows.Forms.Form
     Dim sentFuncion As New Funcion.Funcion
     Dim sentVentas As New SentVentas.Ventas

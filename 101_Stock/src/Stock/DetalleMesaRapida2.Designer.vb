@@ -1,5 +1,5 @@
 Namespace Stock
-<Global.Microsoft.VisualBasic.CompilerServices.DesignGenerated()> _
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class DetalleMesaRapida2
     Inherits System.Windows.Forms.Form
 

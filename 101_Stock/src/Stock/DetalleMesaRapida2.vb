@@ -3,7 +3,7 @@ Imports SentMesa
 Imports System.Runtime.InteropServices
 
 Namespace Stock
-Public Class DetalleMesaRapida2
+Partial Public Class DetalleMesaRapida2
     Private presupuesto As New SentPresupuesto.Presupuesto()
     Private sentmesa As New SentMesa.Mesa()
     Private sentFuncion As New Funcion.Funcion()

@@ -408,10 +408,6 @@ Partial Public Class Devolucion
         Ultimo()
     End Sub
 
-    Private Sub cmdBuscar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Buscar()
-    End Sub
-
     Private Sub Volcar2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' The text is set before Focus so that anything run on focus sees "linea".
         txtFocus.Text = "linea"

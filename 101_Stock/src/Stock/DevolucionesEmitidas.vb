@@ -11,7 +11,7 @@ Namespace Stock
 ''' are read from ElriVo.xml and written back to it.
 ''' </summary>
 <System.CodeDom.Compiler.GeneratedCode("System.Resources.Tools.StronglyTypedResourceBuilder", "17.0.0.0"), System.Diagnostics.DebuggerNonUserCode()> _
-Public Class DevolucionesEmitidas
+Partial Public Class DevolucionesEmitidas
     Inherits System.Windows.Forms.Form
     Private Shared resourceMan As System.Resources.ResourceManager
     Private Shared resourceCulture As System.Globalization.CultureInfo

@@ -6,7 +6,7 @@ Namespace Stock
 ''' Maintenance screen for the DIAS table. It browses a list of CODDIA keys and shows one record at
 ''' a time in two text boxes.
 ''' </summary>
-Public Class Dias
+Partial Public Class Dias
 
 #Region " Códig generado por el Diseñador de Windows Forms "
     Dim SentDias As New SentDias.Dias

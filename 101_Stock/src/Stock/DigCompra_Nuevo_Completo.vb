@@ -6,7 +6,7 @@ Imports System.Data.SqlClient
 Imports System.Xml
 
 Namespace Stock
-Public Class DigCompra_Nuevo_Completo
+Partial Public Class DigCompra_Nuevo_Completo
 
     Public Sub New()
         MyBase.New()

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Drawing.Drawing2D
 
 Namespace Stock
-Public Class DigCompra_Ultimo
+Partial Public Class DigCompra_Ultimo
     Inherits System.Windows.Forms.Form
     Dim file As OpenFileDialog
     Dim imagen As String

@@ -1,4 +1,5 @@
 Namespace Stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Donacion
     Inherits System.Windows.Forms.Form
 
@@ -34,6 +35,8 @@ Partial Class Donacion
     Friend WithEvents TxtMoneda9 As TxtMoneda.TxtMoneda
     Friend WithEvents TxtMoneda10 As TxtMoneda.TxtMoneda
     Friend WithEvents Label21 As System.Windows.Forms.Label
+
+    Private components As System.ComponentModel.IContainer
 
     'NOTA: el Diseñador de Windows Forms requiere el siguiente procedimiento
     'Se puede modificar usando el Diseñador de Windows Forms. 

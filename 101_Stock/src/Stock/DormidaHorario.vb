@@ -8,7 +8,7 @@ Namespace Stock
 ''' (HabilitarBotones) or edit mode (DeshabilitarBotones), and cmdGrabar.Enabled is what tells the
 ''' two apart elsewhere.
 ''' </summary>
-Public Class DormidaHorario
+Partial Public Class DormidaHorario
     Dim SentDormidaHorario As New SentDormidaHorario.SentDormidaHorario
     ''' <summary>
     ''' When True, the next navigation or VerificarDatos call reloads dtCodigo. Save, cancel and

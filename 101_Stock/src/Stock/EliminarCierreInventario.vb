@@ -4,7 +4,7 @@ Imports System.IO
 Imports System.Xml
 
 Namespace Stock
-Public Class EliminarCierreInventario
+Partial Public Class EliminarCierreInventario
     Dim sentInventario As New QuaneRio.Inventario
     Private Color1 As String
     Private Color2 As String

@@ -4,7 +4,7 @@ Imports System.ComponentModel
 Imports System.Windows.Forms
 
 Namespace stock
-Public Class EliminarRemisión
+Partial Public Class EliminarRemisión
     Inherits System.Windows.Forms.Form
     Private sentFuncion As New Funcion.Funcion()
     Private sentEntregaMercaderia As New sentEntregaMercaderia.EntregaMercaderia

@@ -2,7 +2,7 @@ Imports LaMarvin.Windows.Forms
 Imports System.IO
 Imports System.Xml
 Namespace Stock
-Public Class EliminarVentaBalanza
+Partial Public Class EliminarVentaBalanza
     Dim SentPais As New SentPais.Pais
     Private CargarDatos As Boolean = True
     Dim dtCodigo As DataTable

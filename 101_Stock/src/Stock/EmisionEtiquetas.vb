@@ -1,5 +1,5 @@
 Namespace stock
-Public Class EmisionEtiquetas
+Partial Public Class EmisionEtiquetas
     Inherits System.Windows.Forms.Form
     'añadiendo funciones
     Dim sentFuncion As New Funcion.Funcion

@@ -6,7 +6,7 @@ Imports System.Data.DataTable
 Imports System.Data.DataSet
 
 Namespace Stock
-Public Class Empleado2
+Partial Public Class Empleado2
     Dim SentEmpleado2 As New SentEmpleado2.Empleado2
     ''' <summary>
     ''' Starts True so the first navigation after load fetches the list.

@@ -8,6 +8,9 @@ Partial Public Class EntregaMercaderia
     Dim sentdetpc As New SentRangoComprobanteDetalle2.SentRangoComprobanteDetalle
     Dim myDataSet As New DataSet("myDataSet")
     Dim myDataSet2 As New DataSet("myDataSet2")
+    Dim Color1 As String
+    Dim Color2 As String
+    Dim decimales, canDecimales As Integer
     ''' <summary>
     ''' Declared WithEvents without an instance, so its handlers fire only once a grid is assigned.
     ''' </summary>

@@ -64,5 +64,6 @@ Partial Class EntregaMercaderiaRemisionCOPIA2
     Friend WithEvents TextBox36 As System.Windows.Forms.TextBox
     Friend WithEvents Label58 As System.Windows.Forms.Label
     Friend WithEvents Label59 As Label
+    Friend WithEvents TxtMotivoemision As System.Windows.Forms.TextBox
 End Class
 End Namespace

@@ -37,6 +37,9 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
     Dim myDataSet As New DataSet("myDataSet")
     Dim myDataSet2 As New DataSet("myDataSet2")
     Dim detEntrega As New DataTable("detEntrega")
+    Dim iniciovigencia As String
+    Dim CODIGO As Integer
+    Dim NroSerie As String = ""
     Dim detEntregaDetVentas As New DataTable("detEntregaDetVentas")
     Dim DetEntregaVentas As New DataTable("DetEntregaVentas")
     Dim aux3 As New TxtMoneda.TxtMoneda

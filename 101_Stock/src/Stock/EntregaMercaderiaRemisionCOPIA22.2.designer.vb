@@ -2,6 +2,8 @@ Namespace Stock
 Partial Class EntregaMercaderiaRemisionCOPIA22
     Inherits System.Windows.Forms.Form
 
+    Private components As System.ComponentModel.IContainer
+
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.

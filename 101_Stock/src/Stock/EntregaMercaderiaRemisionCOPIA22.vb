@@ -15,6 +15,10 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
     Dim sentfuncion2 As New Funcion.Cadenas
     Dim sentEntregaMercaderia As New sentEntregaMercaderia.EntregaMercaderia
     Dim sentdetpc As New SentDetallePc.DetPc
+    Dim serie As String
+    Dim Timbrado As String
+    Dim numSucursalPertenece As String
+    Dim codcompro As Integer
     Dim myDataSet As New DataSet("myDataSet")
     Dim myDataSet2 As New DataSet("myDataSet2")
     ''' <summary>

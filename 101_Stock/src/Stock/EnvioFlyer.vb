@@ -8,7 +8,7 @@ Imports System.IO
 Imports System.Xml
 
 Namespace stock
-Friend Class EnvioFlyer
+Partial Friend Class EnvioFlyer
     Dim sentFuncion As New Funcion.Funcion
     Dim estado As Integer = 0
     ReadOnly Cod_Empresa As Long = EmpCodigo

@@ -1,6 +1,6 @@
 Imports sentEntregaMercaderia
 Namespace Stock
-Public Class ErroresDeposito
+Partial Public Class ErroresDeposito
     Inherits System.Windows.Forms.Form
 
 #Region "Variables"

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class ErroresTransferencia
+Partial Public Class ErroresTransferencia
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

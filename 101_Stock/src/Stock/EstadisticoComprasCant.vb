@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Xml
 
 Namespace Stock
-Public Class EstadisticoComprasCant
+Partial Public Class EstadisticoComprasCant
 
     Dim i As Integer
     Dim condicion As String

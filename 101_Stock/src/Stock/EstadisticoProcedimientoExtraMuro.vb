@@ -4,7 +4,7 @@ Namespace Stock
 ''' opens the chosen statistic in a Crystal Reports viewer. Window state and gradient colours are
 ''' kept in ElriVo.xml between sessions.
 ''' </summary>
-Public Class EstadisticoProcedimientoExtraMuro
+Partial Public Class EstadisticoProcedimientoExtraMuro
     Dim i As Integer
     ''' <summary>
     ''' SQL filter fragment built by ArmarCondicion and passed to every report method.

@@ -4,7 +4,7 @@ Namespace Stock
 ''' (Fecha3/Fecha4) and a supplier-code range (TextBox9/TextBox10). Each bound is optional, and a
 ''' missing bound leaves that side of the range open.
 ''' </summary>
-Public Class FacturasPendientesSinChequeConfeccionado
+Partial Public Class FacturasPendientesSinChequeConfeccionado
     Private i As Integer
     Dim condicion As String = ""
     Dim condicioncliente As String = ""

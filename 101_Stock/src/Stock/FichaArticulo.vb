@@ -9,7 +9,7 @@ Namespace stock
 ''' and either side may be left empty to leave that end of the range open. Mostrar validates the
 ''' input, rebuilds condiciones and orden, then calls am.
 ''' </summary>
-Public Class FichaArticulo
+Partial Public Class FichaArticulo
     Inherits System.Windows.Forms.Form
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

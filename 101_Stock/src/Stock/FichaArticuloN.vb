@@ -4,7 +4,7 @@ Namespace stock
 ''' fragments "condiciones" and "orden", which it passes to Informes.InfFichaArticuloN. It also
 ''' keeps its window state and gradient colours in ElriVo.xml.
 ''' </summary>
-Public Class FichaArticuloN
+Partial Public Class FichaArticuloN
 
     Private Funcion As New Funcion.Funcion
     Private Informes As New SentInformes.Informes

@@ -9,7 +9,7 @@ Namespace stock
 ''' This screen collects the product record report filters, builds a SQL condition from them, and
 ''' keeps the window state and gradient colours in ElriVo.xml between sessions.
 ''' </summary>
-Public Class FichaProductos
+Partial Public Class FichaProductos
 
     Inherits System.Windows.Forms.Form
 

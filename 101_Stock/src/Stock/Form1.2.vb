@@ -7,7 +7,7 @@ Imports System.Drawing.Printing
 Imports System.threading
 
 Namespace stock
-Public Class Form1
+Partial Public Class Form1
     Dim escucha As New Thread(AddressOf escuchar)
 
     Public WithEvents evento As New PrintDocument

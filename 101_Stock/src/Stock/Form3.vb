@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class Form3
+Partial Public Class Form3
 
     Private Sub Form3_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 

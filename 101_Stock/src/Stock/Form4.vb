@@ -2,7 +2,7 @@ Namespace Stock
 ''' <summary>
 ''' This class is empty; its designer part only sets the caption.
 ''' </summary>
-Public Class Form4
+Partial Public Class Form4
 
 End Class
 End Namespace

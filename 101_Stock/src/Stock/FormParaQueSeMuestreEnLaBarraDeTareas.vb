@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class FormParaQueSeMuestreEnLaBarraDeTareas
+Partial Public Class FormParaQueSeMuestreEnLaBarraDeTareas
 
     Public Sub New()
 

@@ -3,7 +3,7 @@ Namespace Stock
 ''' Hidden form driven by two timers: quote follow-ups every 30 seconds and the daily report check
 ''' every 5 seconds.
 ''' </summary>
-Public Class FormTimer
+Partial Public Class FormTimer
 
     ''' <summary>
     ''' Checks open quotes and records one notice each time a quote crosses a state.

@@ -5,7 +5,7 @@ Namespace stock
 ''' Borderless dialog that reports its result through Tag: True after Aceptar, and False after
 ''' Cancelar or Escape.
 ''' </summary>
-Public Class FormatoComprobante
+Partial Public Class FormatoComprobante
     Dim sentFuncion As New Funcion.Funcion
     Dim veces As Integer = 1
     Dim Acceso As Boolean

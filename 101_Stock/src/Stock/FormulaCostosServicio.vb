@@ -4,7 +4,7 @@ Imports System.Drawing.Printing
 Imports System.Xml
 
 Namespace Stock
-Public Class FormulaCostosServicio
+Partial Public Class FormulaCostosServicio
     Inherits System.Windows.Forms.Form
     Dim sentdetpc As New SentRangoComprobanteDetalle.SentRangoComprobanteDetalle
     Dim sentAjustes As New SentFormulaCosto.FormulaCosto

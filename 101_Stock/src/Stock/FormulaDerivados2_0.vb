@@ -8,7 +8,7 @@ Imports System.Xml.XPath
 Imports System.Reflection
 Imports SentFormula
 Namespace Stock
-Public Class FormulaDerivados2_0
+Partial Public Class FormulaDerivados2_0
     Dim sentFormula As New SentFormula.FormulaDerivado
 
 #Region " valores "

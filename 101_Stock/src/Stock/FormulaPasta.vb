@@ -4,7 +4,7 @@ Imports SentFormula
 Imports System.ComponentModel
 
 Namespace Stock
-Public Class FormulaPasta
+Partial Public Class FormulaPasta
     Private sentFormulaPasta As New SentFormula.FormulaPasta
     Private Color1 As String
     Private Color2 As String

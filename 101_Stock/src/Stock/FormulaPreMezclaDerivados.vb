@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class FormulaPreMezclaDerivados
+Partial Public Class FormulaPreMezclaDerivados
     Dim sentFormula As Global.SentFormula.FormulaPreMezclaDerivados
     Dim Color1 As String
     Dim Color2 As String

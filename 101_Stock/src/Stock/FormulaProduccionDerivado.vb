@@ -3,7 +3,7 @@ Imports System.Xml
 Imports Stock.Principal
 
 Namespace Stock
-Public Class FormulaProduccionDerivado
+Partial Public Class FormulaProduccionDerivado
     Inherits System.Windows.Forms.Form
     Private formulaDerivado As New SentFormula.FormulaDerivado
 

@@ -5,7 +5,7 @@ Namespace Stock
     ''' This is the checkout dialog. It turns a stay and its consumptions into one sale, checks that
     ''' the payments match the total, saves the sale, and optionally prints a ticket or an invoice.
     ''' </summary>
-    Public Class FrmFacturacionHabitacion
+    Partial Public Class FrmFacturacionHabitacion
 
         Private _numCaja As Long
         Private _codApertura As Long

@@ -4,7 +4,7 @@ Imports SentCierreCaja
 Imports SentVentas
 
 Namespace Stock
-Public Class FrmHabitaciones
+Partial Public Class FrmHabitaciones
 
     Private oCierreCaja As New CierreCaja
     Private tarjetas As New Dictionary(Of Long, UcHabitacion)

@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 
 Namespace Stock
-Public Class FrmLiberarHabitacionEmergencia
+Partial Public Class FrmLiberarHabitacionEmergencia
     Private objSentHabitacion As New SentHabitacion.Habitacion
 	Private Sub FrmLiberarHabitacionEmergencia_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 		CargarHabitaciones()

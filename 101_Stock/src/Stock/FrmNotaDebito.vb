@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class FrmNotaDebito
+Partial Public Class FrmNotaDebito
     Private sentFuncion As New Funcion.Funcion
     Dim codigoCliente As String
     Dim modificar As Boolean

@@ -1,4 +1,5 @@
 Namespace Stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FrmOrdenfabricacion222
     Inherits System.Windows.Forms.Form
 

@@ -7,7 +7,7 @@ Imports System.Xml
 Imports System.Reflection
 
 Namespace Stock
-Public Class frmRutas
+Partial Public Class frmRutas
     Dim sentRuta As New SentRutas.Rutas
     Dim sentFuncion As New Funcion.Funcion
     Dim ann As New Funcion.Sistema

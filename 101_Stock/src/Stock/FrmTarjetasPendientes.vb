@@ -3,7 +3,7 @@ Namespace Stock
 ''' This form lists card-paid sales still missing card data, filters them by sale number and records
 ''' the card type and voucher for the clicked row.
 ''' </summary>
-Public Class FrmTarjetasPendientes
+Partial Public Class FrmTarjetasPendientes
 
     '!-------------[ VARIABLES ]-------------!
     Private dsVentasTarjeta As DataSet

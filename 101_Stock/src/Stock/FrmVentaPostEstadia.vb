@@ -10,7 +10,7 @@ Namespace Stock
 ''' Sale screen for products consumed after a stay. It covers room and stock location choice, line
 ''' items, VAT totals, payments against the open register, and issuing a ticket or invoice.
 ''' </summary>
-Public Class FrmVentaPostEstadia
+Partial Public Class FrmVentaPostEstadia
 
     Private sentFuncion As New Funcion.Funcion()
     Private sentVentas As New SentVentas.Ventas()

@@ -9,7 +9,7 @@ Imports System.Linq
 
 
 Namespace stock
-Public Class GastosCompras
+Partial Public Class GastosCompras
     Inherits System.Windows.Forms.Form
     Private max As New Funcion.Funcion ' inicializo el objeto de clase Funcion
     Private fecha As New Funcion.Funcion 'inicializo el objeto de clase Funcion

@@ -7,7 +7,7 @@ Imports System.Xml
 Imports System.Reflection
 
 Namespace stock
-Public Class GeneraDatosPalm
+Partial Public Class GeneraDatosPalm
     Inherits System.Windows.Forms.Form
     Dim i As Integer
     'Variables para guardar los colores

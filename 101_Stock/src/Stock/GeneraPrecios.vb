@@ -8,7 +8,7 @@ Imports System.Reflection
 Imports System.IO
 
 Namespace Stock
-Public Class GeneraPrecios
+Partial Public Class GeneraPrecios
     Inherits System.Windows.Forms.Form
     Dim generadorPrecios As New SentGeneraPrecio.GeneraPrecio
     Dim sentfuncion As New Funcion.Funcion

@@ -5,7 +5,7 @@ Imports System.Xml
 Imports Funcion
 
 Namespace stock
-Public Class GeneracionCodigo
+Partial Public Class GeneracionCodigo
     Dim Producto As New SentProducto.Producto
     Dim sentFuncion As New Funcion.Funcion
     Dim condiciones As String = ""

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 
 Namespace Stock
-Public Class GeneracionDeComisiones
+Partial Public Class GeneracionDeComisiones
     Private bdd As BD.ABD
     Private command As SqlClient.SqlCommand
     Private adapter As New SqlClient.SqlDataAdapter

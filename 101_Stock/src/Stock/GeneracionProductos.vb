@@ -7,7 +7,7 @@ Imports System.IO
 Imports Funcion
 Imports Funcion.Cadenas
 Namespace stock
-Public Class GeneracionProductos
+Partial Public Class GeneracionProductos
 	Inherits System.Windows.Forms.Form
 	Dim sentFuncion As New Funcion.Funcion
 	'Generaciones de Productos

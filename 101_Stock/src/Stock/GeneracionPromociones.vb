@@ -8,7 +8,7 @@ Namespace Stock
 ''' renewable promotions found in a second range and, if the box is ticked, deactivating those in a
 ''' third. Each range can be previewed in a report, and the counts are shown before processing.
 ''' </summary>
-Public Class GeneracionPromociones
+Partial Public Class GeneracionPromociones
 
     Private sentFuncion As New Funcion.Funcion
     Private SentPromocion As New SentPromocion.Sentpromocion

@@ -12,7 +12,7 @@ Imports WinPopup.WinPopup
 Imports CrystalDecisions.Windows.Forms
 
 Namespace Stock
-Public Class GenerarAdelantoSubAgente
+Partial Public Class GenerarAdelantoSubAgente
 #Region "Variables del FORM..."
     '--------Variables del Form...
     Private condicion, Color1, Color2 As String

@@ -7,7 +7,7 @@ Imports System.xml
 Imports System.IO
 
 Namespace stock
-Public Class GenerarPagoComision
+Partial Public Class GenerarPagoComision
     Inherits System.Windows.Forms.Form
     Dim SentInformes As New SentInformes.Informes
     Dim sentVentas As New SentVentas.Ventas

@@ -19,7 +19,7 @@ Namespace Stock
 ''' Builds commission reports for sub-agents and exports payment batches as Excel sheets and bank
 ''' text files. Exports are refused while duplicate suppliers or customers exist.
 ''' </summary>
-Public Class GenerarPagoSubAgentes
+Partial Public Class GenerarPagoSubAgentes
     Inherits System.Windows.Forms.Form
 
 #Region " Windows Form Designer generated code "

@@ -8,7 +8,7 @@ Namespace Stock
 ''' writes the invoice rows to an Excel sheet. Both paths use the same filter text built by
 ''' ArmarCondicion.
 ''' </summary>
-Public Class GenerarRangoResumenIVA
+Partial Public Class GenerarRangoResumenIVA
     Inherits System.Windows.Forms.Form
     Dim SentInformes As New SentInformes.Informes
     Dim ann As New Funcion.Sistema

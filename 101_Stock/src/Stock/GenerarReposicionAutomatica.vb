@@ -8,7 +8,7 @@ Namespace Stock
 ''' shipment header, the per-lot shipment lines and the automatic transfers. In Excesos mode the
 ''' percentage works on CANTPEDIDO; in Compras mode it works on SALDO.
 ''' </summary>
-Public Class GenerarReposicionAutomatica
+Partial Public Class GenerarReposicionAutomatica
 
     Private SentTransferencias As New SentTransferencias.Transferencias
     Private JalvoTec As New JalvoTec.Reposicion

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class GenerarTransferencias
+Partial Public Class GenerarTransferencias
     Inherits System.Windows.Forms.Form
 
 #Region "Variables"

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class GenerarTxTBalanza
+Partial Public Class GenerarTxTBalanza
 
     Public Sub New()
         MyBase.New()

@@ -8,7 +8,7 @@ Imports System.Drawing.Printing
 Imports System.Windows.Forms
 
 Namespace Stock
-Public Class GenerarTxtSudamerisPagoSIPAP
+Partial Public Class GenerarTxtSudamerisPagoSIPAP
 
     Inherits System.Windows.Forms.Form
     ''' <summary>

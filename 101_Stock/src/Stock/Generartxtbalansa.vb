@@ -5,7 +5,7 @@ Imports System.Reflection
 Imports System.Drawing.Drawing2D
 Imports System.Threading
 Namespace Stock
-Public Class Generartxtbalansa
+Partial Public Class Generartxtbalansa
     Inherits System.Windows.Forms.Form
 
 #Region " Windows Form Designer generated code "

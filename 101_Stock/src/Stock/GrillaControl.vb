@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Xml
 
 Namespace Stock
-Public Class GrillaControl
+Partial Public Class GrillaControl
 
     ''' <summary>
     ''' This holds the loaded rows while searching, and only the ticked rows after Aceptar.

@@ -14,7 +14,7 @@ Namespace Stock
 ''' for navigation, and dtDescripcion holds the detail row of the current room. Each TextBox Tag
 ''' carries the database key, and its Text shows the number the user types.
 ''' </summary>
-Public Class Habitacion
+Partial Public Class Habitacion
 
     Private SentHabitacion As New SentHabitacion.Habitacion
     ''' <summary>

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class HabitacionFrigobar
+Partial Public Class HabitacionFrigobar
 
     Private dtCodigo As DataTable
     Private dtDescripcion As DataTable

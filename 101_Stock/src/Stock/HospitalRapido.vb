@@ -5,7 +5,7 @@ Imports System.IO
 Imports System.Xml
 
 Namespace Stock
-Public Class HospitalRapido
+Partial Public Class HospitalRapido
     Private sentCliente As New SentClientes.Clientes
     Private CargarDatos As Boolean = True
     Dim Color1, Color2 As String

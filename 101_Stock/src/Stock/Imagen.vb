@@ -1,7 +1,7 @@
 Imports System.Drawing.Drawing2D
 Imports System.IO
 Namespace stock
-Public Class Imagen
+Partial Public Class Imagen
     Public direccionImagen As String
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()

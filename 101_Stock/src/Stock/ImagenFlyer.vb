@@ -10,7 +10,7 @@ Namespace stock
 ''' Form for flyer image records, with two modes set by the buttons. While browsing, navigation and
 ''' search work; while inserting or updating, only Grabar and Cancelar are active.
 ''' </summary>
-Friend Class ImagenFlyer
+Partial Friend Class ImagenFlyer
     Inherits System.Windows.Forms.Form
 
     Private ReadOnly sentFuncion As New Funcion.Funcion()

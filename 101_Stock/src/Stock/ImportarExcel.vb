@@ -3,7 +3,7 @@ Imports System.Runtime.InteropServices
 Imports Microsoft.Office.Interop.Excel
 
 Namespace Stock
-Public Class ImportarExcel
+Partial Public Class ImportarExcel
 
     Private ExcelFilePath As String
     Public dtResultado As DataTable

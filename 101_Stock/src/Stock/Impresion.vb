@@ -6,7 +6,7 @@ Imports System.Reflection
 Imports System.IO
 
 Namespace Stock
-Public Class Impresion
+Partial Public Class Impresion
 
     Dim Color1 As String
     Dim Color2 As String

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class ImpresionFleje
+Partial Public Class ImpresionFleje
     Private Color1 As String
     Private Color2 As String
     ''' <summary>

@@ -7,7 +7,7 @@ Imports System.Reflection
 
 
 Namespace stock
-Public Class ImpresionNueva
+Partial Public Class ImpresionNueva
 
     Dim funcion As New Funcion.Funcion
     Dim Cadenas As New Funcion.Cadenas

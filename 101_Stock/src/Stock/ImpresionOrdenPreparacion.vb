@@ -5,7 +5,7 @@ Imports System.IO
 Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
 Namespace stock
-Public Class ImpresionOrdenPreparacion
+Partial Public Class ImpresionOrdenPreparacion
     Inherits System.Windows.Forms.Form
 
     Private sentFuncion As New Funcion.Funcion

@@ -5,7 +5,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 
 Namespace stock
-Public Class ImpresionPagos
+Partial Public Class ImpresionPagos
     Inherits System.Windows.Forms.Form
 
     Dim objVentasCaja As New SentVentasCaja.VentasCaja

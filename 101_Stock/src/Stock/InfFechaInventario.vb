@@ -3,7 +3,7 @@ Imports system.IO
 Imports system.Drawing.Drawing2D
 Imports System.Drawing.Printing
 Namespace Stock
-Public Class InfFechaInventario
+Partial Public Class InfFechaInventario
     Private i As Integer
     ''' <summary>
     ''' Built by ArmarCondicion and read only by infInfFechaInventario.

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Xml
 Imports BD.Seguridad
 Namespace Stock
-Public Class InfProcesoFechaInventario
+Partial Public Class InfProcesoFechaInventario
     Dim i As Integer
     Dim condicion As String
     Dim Color1 As String

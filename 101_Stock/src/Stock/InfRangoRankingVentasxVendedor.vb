@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class InfRangoRankingVentasxVendedor
+Partial Public Class InfRangoRankingVentasxVendedor
     Dim sentInformes As New SentInformes.Informes
     Dim condicion As String
 

@@ -7,7 +7,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 
 Namespace Stock
-Public Class InfRop
+Partial Public Class InfRop
    Private SentInformes As New SentInformes.Informes
    Private ann As New Funcion.Sistema
    Private Color1 As String

@@ -10,7 +10,7 @@ Namespace Stock
 ''' Data-entry form for vehicle records. Each lookup field keeps its internal key in Tag, the code
 ''' the user sees in Text and the description in the Label beside it.
 ''' </summary>
-Public Class IngresoVehiculos
+Partial Public Class IngresoVehiculos
 	
 	Dim SentIngresoVehiculos As New SentIngresoVehiculos.IngresoVehiculos
 	''' <summary>

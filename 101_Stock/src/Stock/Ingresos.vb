@@ -7,7 +7,7 @@ Imports Funcion
 Imports BD
 
 Namespace Stock
-Public Class Ingresos
+Partial Public Class Ingresos
     Inherits System.Windows.Forms.Form
     Private sentIngresos As New SentIngresos.Ingresos()
     Private sentCaja As New SentCaja.Caja()

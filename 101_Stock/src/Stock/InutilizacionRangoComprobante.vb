@@ -9,7 +9,7 @@ Namespace Stock
 ''' branch and the document type are kept in the Tag of their text boxes, while the Text holds what
 ''' the user typed.
 ''' </summary>
-Public Class InutilizacionRangoComprobante
+Partial Public Class InutilizacionRangoComprobante
 
     Private ZalroRex As New ZalroRex.Cobranzas
     Private SentInutilizacion As New SentInutilizacion.Inutilizacion

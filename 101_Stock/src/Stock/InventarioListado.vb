@@ -13,7 +13,7 @@ Namespace Stock
 ''' leaves that side of the range open, and two empty ends add no condition. Window state and
 ''' gradient colours are read from ElriVo.xml beside the executable and written back to it.
 ''' </summary>
-Public Class InventarioListado
+Partial Public Class InventarioListado
     Inherits System.Windows.Forms.Form
     ''' <summary>
     ''' ArmarCondicion fills this with a chain of "AND ..." clauses. It is reset at the start of

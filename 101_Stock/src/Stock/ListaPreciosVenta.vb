@@ -8,7 +8,7 @@ Namespace Stock
 ''' Sales price list filter screen. Each filter is a Desde/Hasta pair in which the text box holds
 ''' the visible number, its Tag the looked-up key, and the label beside it the description.
 ''' </summary>
-Public Class ListaPreciosVenta
+Partial Public Class ListaPreciosVenta
     Inherits System.Windows.Forms.Form
     Dim Funcion As New Funcion.Funcion
     Dim i As Integer

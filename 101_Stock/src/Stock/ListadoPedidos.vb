@@ -2,7 +2,7 @@ Imports System.Data
 Imports System.Data.SqlClient
 Imports Reportes
 Namespace Stock
-Public Class ListadoPedidos
+Partial Public Class ListadoPedidos
 
     Private Sub ListadoPedidos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call AsignarEventos(Me)

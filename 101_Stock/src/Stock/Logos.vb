@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class Logos
+Partial Public Class Logos
     Dim color1 As String
     Dim color2 As String
     Dim dtCodigo As New DataTable

@@ -3,7 +3,7 @@ Imports System.Xml
 Imports System.Reflection
 
 Namespace stock
-Public Class MODELOS
+Partial Public Class MODELOS
     Inherits System.Windows.Forms.Form
     Dim max As New Funcion.Funcion
     Private fecha As New Funcion.Funcion

@@ -7,7 +7,7 @@ Namespace Stock
 ''' time in the detail fields, bulk-inserts rates for every product of a supplier, and paints a
 ''' gradient background whose colours are kept in ElriVo.xml.
 ''' </summary>
-Public Class MantenimientoListaVendedorComision
+Partial Public Class MantenimientoListaVendedorComision
 
     Private SentMantenimientoCosto As New SentMantenimientoListaVendedorComision.SentMantenimientoListaVendedorComision
     Dim CargarDatos As Boolean = True

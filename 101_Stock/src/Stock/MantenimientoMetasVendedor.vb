@@ -8,7 +8,7 @@ Imports CrystalDecisions
 Imports CrystalDecisions.Shared
 
 Namespace Stock
-Public Class MantenimientoMetasVendedor
+Partial Public Class MantenimientoMetasVendedor
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

@@ -4,7 +4,7 @@ Imports System.Drawing.Drawing2D
 Imports System.Windows.Forms
 
 Namespace Stock
-Public Class MantenimientoProductos
+Partial Public Class MantenimientoProductos
     Inherits System.Windows.Forms.Form
     Private SentMantenimiento As New sentMantenimientoPrecio.sentMantenimientoProductos
     Private CargarDatos As Boolean = True

@@ -12,7 +12,7 @@ Imports System.Windows
 Imports SentMantenimientoPromocion
 
 Namespace Stock
-Public Class MantenimientoPromocion
+Partial Public Class MantenimientoPromocion
     Dim SentMantenimientoPromocion As New SentMantenimientoPromocion.sentMantenimientoPromocion
     Dim CargarDatos As Boolean = True
     Dim color1 As String

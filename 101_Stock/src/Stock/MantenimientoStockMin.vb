@@ -5,7 +5,7 @@ Imports System.Xml
 Imports System.ComponentModel
 
 Namespace Stock
-Public Class MantenimientoStockMin
+Partial Public Class MantenimientoStockMin
     Dim SentMantenimientoPrecio As New sentMantenimientoPrecio.sentMantenimientoPrecio
     Dim SentStockMinimo As New SentStockMinimo.SentStockMinimo
 

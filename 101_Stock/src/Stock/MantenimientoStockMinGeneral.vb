@@ -6,6 +6,7 @@ Partial Public Class MantenimientoStockMinGeneral
 
     Friend WithEvents TextBox7 As TextBox
     Friend WithEvents TextBox19 As TextBox
+    Friend WithEvents TextBox20 As System.Windows.Forms.TextBox
 
     Private Sub TextBox20_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox20.KeyDown
         ' Up and Down arrows move focus to neighbouring fields; other keys reach the text box

@@ -11,7 +11,7 @@ Namespace Stock
 ''' expiry/batch rows fill dGPrecio. A row is edited through Fecha1 and TextBox7, not in the grid.
 ''' Background colours are read from and written back to ElriVo.xml.
 ''' </summary>
-Public Class MantenimientoVcto
+Partial Public Class MantenimientoVcto
     Inherits System.Windows.Forms.Form
     Dim SentMantenimientoVcto As New SentMantenimientoVcto.MantenimientoVcto
 

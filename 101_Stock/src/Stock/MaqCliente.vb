@@ -5,7 +5,7 @@ Imports System.IO
 Imports System.Reflection
 Imports System.Xml
 Namespace Stock
-Public Class MaqCliente
+Partial Public Class MaqCliente
     Inherits System.Windows.Forms.Form
     Private SentMaquina As New SentMaquinas.MaqCliente()
     ''' <summary>

@@ -12,6 +12,30 @@ Partial Public Class Maquina2
     Friend WithEvents TxtMoneda4 As TxtMoneda.TxtMoneda
     Friend WithEvents TxtMoneda3 As TxtMoneda.TxtMoneda
     Friend WithEvents cmdGrabar As System.Windows.Forms.Button
+    Friend WithEvents Borrar1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Borrar2 As System.Windows.Forms.PictureBox
+    Friend WithEvents cmdAnterior As System.Windows.Forms.Button
+    Friend WithEvents cmdBuscar As System.Windows.Forms.Button
+    Friend WithEvents cmdCancelar As System.Windows.Forms.Button
+    Friend WithEvents cmdEliminar As System.Windows.Forms.Button
+    Friend WithEvents cmdModificar As System.Windows.Forms.Button
+    Friend WithEvents cmdNuevo As System.Windows.Forms.Button
+    Friend WithEvents cmdPrimero As System.Windows.Forms.Button
+    Friend WithEvents cmdSiguiente As System.Windows.Forms.Button
+    Friend WithEvents cmdUltimo As System.Windows.Forms.Button
+    Friend WithEvents dgProductos As System.Windows.Forms.DataGrid
+    Friend WithEvents Fecha1 As Fecha.Fecha
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox8 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox9 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtMoneda1 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda2 As TxtMoneda.TxtMoneda
+    Friend WithEvents Volcar1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Volcar2 As System.Windows.Forms.PictureBox
 
     Private dtMateriaPrima As DataTable
 

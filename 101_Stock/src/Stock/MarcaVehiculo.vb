@@ -5,7 +5,7 @@ Imports SentMarcaVehiculos
 Imports System.Xml
 
 Namespace Stock
-Public Class MarcaVehiculo
+Partial Public Class MarcaVehiculo
     Dim SentMarcaVehiculos As New SentMarcaVehiculos.MarcaVehiculos
     Dim CargarDatos As Boolean = True
     Dim dtCodigo As DataTable

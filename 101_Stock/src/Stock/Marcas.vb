@@ -5,7 +5,7 @@ Imports System.Drawing.Drawing2D
 Imports System.Configuration
 Imports System.Data.SqlClient
 Namespace stock
-Public Class MARCAS
+Partial Public Class MARCAS
 #Region "Variables"
     Dim max As New Funcion.Funcion()
     Dim fecha As New Funcion.Funcion()

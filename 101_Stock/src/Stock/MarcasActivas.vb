@@ -1,7 +1,7 @@
 Imports Funcion.Funcion
 
 Namespace stock
-Public Class MarcasActivas
+Partial Public Class MarcasActivas
     Private SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     Dim condicionesCobranza As String

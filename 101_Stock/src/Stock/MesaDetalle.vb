@@ -2,7 +2,7 @@ Imports System.Drawing.Drawing2D
 Imports System.Runtime.InteropServices
 
 Namespace Stock
-Public Class MesaDetalle
+Partial Public Class MesaDetalle
 
     Private presupuesto As New SentPresupuesto.Presupuesto
     Private sentFuncion As New Funcion.Funcion

@@ -2,7 +2,7 @@ Imports System.Runtime.InteropServices
 Imports System.Text
 
 Namespace Stock
-Public Class MesaDetalleRapida
+Partial Public Class MesaDetalleRapida
     Inherits System.Windows.Forms.Form
     Dim presupuesto As New SentPresupuesto.Presupuesto
     Dim sentmesa As New SentMesa.Mesa

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class MesaFactura
+Partial Public Class MesaFactura
     Private presupuesto As New SentPresupuesto.Presupuesto
     Private dtDetalle As DataTable
     Private CargarDatos As Boolean = True

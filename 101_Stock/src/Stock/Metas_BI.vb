@@ -1,7 +1,7 @@
 Imports WinPopup.WinPopup ' para usar el metodo mensaje
 
 Namespace Stock
-Public Class Metas_BI
+Partial Public Class Metas_BI
     Dim sentMetasBI As New sentMetasBI.MetasBI
     Dim sentFuncion As New Funcion.Funcion
     Private estado As Integer = 0

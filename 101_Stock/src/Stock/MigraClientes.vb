@@ -9,7 +9,7 @@ Imports System.Xml
 Imports System.IO
 
 Namespace stock
-Public Class MigraClientes
+Partial Public Class MigraClientes
     Inherits System.Windows.Forms.Form
     Private ImagenEncabezado = New PictureBox
     Private btnMaximizar1 = New PictureBox

@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports Funcion.Cadenas
 
 Namespace stock
-Public Class MigraProductos
+Partial Public Class MigraProductos
 
     Private ImagenEncabezado As Object = New System.Windows.Forms.PictureBox
     Private Linea1 As Object = New System.Windows.Forms.Label

@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.Xml
 
 Namespace Stock
-Public Class MigracionDatos
+Partial Public Class MigracionDatos
     Dim ImagenEncabezado = New System.Windows.Forms.PictureBox
     Dim btnMaximizar1 = New System.Windows.Forms.PictureBox
     Dim btnCerrar = New System.Windows.Forms.PictureBox

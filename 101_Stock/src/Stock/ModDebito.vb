@@ -5,7 +5,7 @@ Imports SentVentas
 Imports Reportes
 
 Namespace Stock
-Public Class ModDebito
+Partial Public Class ModDebito
 #Region "********************Funciones, Procedimientos************************"
     Dim sentFuncion As New Funcion.Funcion
     Dim sentfuncion2 As New Funcion.Cadenas

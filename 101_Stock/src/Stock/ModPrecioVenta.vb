@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Imports System.Reflection
 
 Namespace stock
-Public Class ModPrecioVenta
+Partial Public Class ModPrecioVenta
 
     Dim sentFuncion As New Funcion.Funcion
     Dim sentPrecioVenta As New SentPrecioVenta.PrecioVenta

@@ -9,7 +9,7 @@ Imports System.Xml
 Imports System.IO
 
 Namespace stock
-Public Class ModPrecioVentaNuevo
+Partial Public Class ModPrecioVentaNuevo
 
     Private sentFuncion As New Funcion.Funcion
     Private objVentas As New SentVentas.Ventas

@@ -10,7 +10,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 Imports SentVerificacion.Verificacion
 
 Namespace Stock
-Public Class Modificacion_Fecha_Inventario
+Partial Public Class Modificacion_Fecha_Inventario
     Dim sentFuncion As New Funcion.Funcion
     Dim sentVerif As New SentVerificacion.Verificacion
 

@@ -3,7 +3,7 @@ Imports System.Xml
 Imports System.ComponentModel
 Imports System.Reflection
 Namespace Stock
-Public Class ModificarVendedor
+Partial Public Class ModificarVendedor
     Inherits System.Windows.Forms.Form
 
 #Region " Windows Form Designer generated code "

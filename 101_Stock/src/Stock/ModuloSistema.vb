@@ -8,7 +8,7 @@ Imports System.Reflection
 
 
 Namespace Stock
-Public Class ModuloSistema
+Partial Public Class ModuloSistema
     Inherits System.Windows.Forms.Form
     Dim oModuloSistema As New SentModuloSistema.ModuloSistema
     Dim sentFuncion As New Funcion.Funcion

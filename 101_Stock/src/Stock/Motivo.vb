@@ -12,7 +12,7 @@ Imports System.Data.SqlClient
 Imports System.Drawing.Drawing2D
 
 Namespace stock
-Public Class Motivo
+Partial Public Class Motivo
     Private sentMarca As New SentMarca.Marca
     Private sentFuncion As New Funcion.Funcion
     Private ann As New Funcion.Sistema

@@ -11,7 +11,7 @@ Namespace Stock
 ''' <summary>
 ''' Movimiento de Productos en Venta
 ''' </summary>
-Public Class MovVentaDescuento
+Partial Public Class MovVentaDescuento
     Inherits System.Windows.Forms.Form
     ''' <summary>
     ''' Filter fragment built by ArmarCondicion, with each clause starting with AND; MovimientoVenta

@@ -2,7 +2,7 @@ Imports System.Xml
 Imports System.IO
 Imports System.Reflection
 Namespace Stock
-Public Class MovimientoApoyo
+Partial Public Class MovimientoApoyo
     ''' <summary>
     ''' Rebuilt by ArmarCondicion before every report.
     ''' </summary>

@@ -5,7 +5,7 @@ Imports System.Drawing
 Imports System.ComponentModel
 
 Namespace stock
-Public Class MovimientoCompras
+Partial Public Class MovimientoCompras
     Inherits System.Windows.Forms.Form
 #Region "Variables"
     Dim SentInformes As New SentInformes.Informes

@@ -7,7 +7,7 @@ Namespace stock
 ''' Option Compare Text makes every string comparison here ignore case. That includes the range
 ''' checks, the sort-column Select Cases and the duplicate sort-column tests.
 ''' </summary>
-Public Class MovimientoOrdenTransferencias
+Partial Public Class MovimientoOrdenTransferencias
     Inherits System.Windows.Forms.Form
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

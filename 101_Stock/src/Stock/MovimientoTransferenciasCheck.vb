@@ -14,7 +14,7 @@ Namespace stock
 ''' Filter screen for transfers between branches: origin and destination ranges, date range, checked
 ''' status, currency and up to three sort columns.
 ''' </summary>
-Public Class MovimientoTransferenciasCheck
+Partial Public Class MovimientoTransferenciasCheck
 
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

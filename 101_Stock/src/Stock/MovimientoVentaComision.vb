@@ -3,7 +3,7 @@ Namespace Stock
 ''' Filter screen for the sales commission movement report. Every Desde/Hasta pair becomes an
 ''' inclusive range, and an empty side leaves that side open.
 ''' </summary>
-Public Class MovimientoVentaComision
+Partial Public Class MovimientoVentaComision
 
     ''' <summary>
     ''' Rebuilt from scratch by ArmarCondicion before each report. It holds AND-prefixed clauses on

@@ -5,7 +5,7 @@ Namespace Stock
 ''' Report filter screen. condiciones holds the filter fragment for the query, canDecimales holds
 ''' the decimals sent to the report, and Color1 and Color2 hold the colour names saved on close.
 ''' </summary>
-Public Class MovimientoVentaProducto
+Partial Public Class MovimientoVentaProducto
     Dim condiciones As String = ""
     Dim canDecimales As Integer
     Dim sentFuncion As New Funcion.Funcion

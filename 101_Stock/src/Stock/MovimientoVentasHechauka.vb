@@ -19,7 +19,7 @@ Namespace stock
 ''' Parameter screen for the sales movement report; it collects dates, currency and rate, and a
 ''' branch range, then builds the filter text for the report.
 ''' </summary>
-Public Class MovimientoVentasHechauka
+Partial Public Class MovimientoVentasHechauka
     Inherits System.Windows.Forms.Form
 
     Dim SentInformes As New Global.SentInformes.Informes

@@ -8,7 +8,7 @@ Namespace stock
 ''' Filter screen for the stock-movement report: ranges of branch, product, family, line, category
 ''' and movement date, plus movement-type check boxes.
 ''' </summary>
-Public Class MovimientosReferencia
+Partial Public Class MovimientosReferencia
     Inherits System.Windows.Forms.Form
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

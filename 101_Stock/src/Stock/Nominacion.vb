@@ -10,7 +10,7 @@ Imports FnFE
 
 
 Namespace Stock
-Public Class Nominacion
+Partial Public Class Nominacion
     Inherits System.Windows.Forms.Form
 
     Dim sentFuncion As New Funcion.Funcion

@@ -11,7 +11,7 @@ Imports CrystalDecisions.ReportSource
 Imports CrystalDecisions.Shared
 Imports System.IO
 Namespace stock
-Public Class Obra
+Partial Public Class Obra
     Private ReadOnly sentObra As New SentClientes.Clientes
     Private ReadOnly sentFuncion As New Funcion.Funcion
     Dim ann As New Funcion.Sistema

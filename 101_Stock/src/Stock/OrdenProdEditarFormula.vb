@@ -4,7 +4,7 @@ Imports Reportes
 Imports SentFormula
 
 Namespace Stock
-Public Class OrdenProdEditarFormula
+Partial Public Class OrdenProdEditarFormula
 
     Dim sentFormula As New SentFormula.FormulaReceta
     Dim Color1 As String

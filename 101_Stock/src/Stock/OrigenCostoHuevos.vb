@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports JalreNix
 Imports System.drawing.color
 Namespace Stock
-Public Class OrigenCostoHuevos
+Partial Public Class OrigenCostoHuevos
     Public dtOrigenCostoHuevos As DataTable
     Private Linea As Integer
 

@@ -4,7 +4,7 @@ Imports System.Math
 Imports BD.BD
 
 Namespace Stock
-Public Class OrigenCostoSubProducto
+Partial Public Class OrigenCostoSubProducto
     Dim sentProduccionMataderoSUB As New SentProduccionMataderoSub.ProduccionMataderoSub
     ''' <summary>
     ''' Linea is the 1-based position of the line being edited or selected, or 0 when none is.

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class POS
+Partial Public Class POS
     Dim SentFeriados As New SentFeriados.Feriados
     ''' <summary>
     ''' When True, the next VerificarDatos call reloads the code list. Saving, cancelling and

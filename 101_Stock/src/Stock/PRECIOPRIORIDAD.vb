@@ -5,7 +5,7 @@ Imports System.Reflection
 Imports System.Data.SqlClient
 
 Namespace stock
-Public Class PrecioPrioridad
+Partial Public Class PrecioPrioridad
     Private max As New Funcion.Funcion
     Private sentFecha As New Funcion.Funcion
     Private sentFuncion As New Funcion.Funcion

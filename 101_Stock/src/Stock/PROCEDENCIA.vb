@@ -2,7 +2,7 @@ Imports MetroFramework
 Imports System.Reflection
 Imports System.Xml
 Namespace stock
-Public Class PROCEDENCIA
+Partial Public Class PROCEDENCIA
     Dim max As New Funcion.Funcion
     Dim fecha As New Funcion.Funcion 'modif
     Dim sentFuncion As New Funcion.Funcion 'modif

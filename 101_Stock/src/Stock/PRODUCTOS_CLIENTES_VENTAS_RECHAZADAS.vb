@@ -5,7 +5,7 @@ Imports System.Xml
 Imports System.ComponentModel
 
 Namespace Stock
-Public Class PRODUCTOS_CLIENTES_VENTAS_RECHAZADAS
+Partial Public Class PRODUCTOS_CLIENTES_VENTAS_RECHAZADAS
     Dim Moneda As New sentMonedas.Monedas
     Dim ds1, ds2 As DataSet
     Dim newRow1 As DataRow

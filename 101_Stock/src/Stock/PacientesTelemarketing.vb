@@ -3,7 +3,7 @@ Imports System.Drawing.Printing
 Imports System.ComponentModel
 Imports Reportes
 Namespace Stock
-Public Class PacientesTelemarketing
+Partial Public Class PacientesTelemarketing
     Dim sentdetpc As New SentRangoComprobanteDetalle.SentRangoComprobanteDetalle
     Dim SentPacienteTelemarketing As New SentPacienteTelemarketing.PacienteTelemarketing
     Dim sentVentas As New SentVentas.Ventas

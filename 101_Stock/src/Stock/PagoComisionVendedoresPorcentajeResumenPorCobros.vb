@@ -12,7 +12,7 @@ Imports CrystalDecisions.Windows.Forms
 Imports CrystalDecisions.CrystalReports.Engine
 
 Namespace stock
-Public Class PagoComisionVendedoresPorcentajeResumenPorCobros
+Partial Public Class PagoComisionVendedoresPorcentajeResumenPorCobros
     Dim SentInformes As New SentInformes.Informes
     ReadOnly sentFuncion As New Funcion.Funcion
     Dim condiciones As String = ""

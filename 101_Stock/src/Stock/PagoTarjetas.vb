@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Xml
 
 Namespace stock
-Public Class PagoTarjetas
+Partial Public Class PagoTarjetas
     Private SentInformes As New SentInformes.Informes
     Private sentFuncion As New Funcion.Funcion
     Private condicionesCobranza As String

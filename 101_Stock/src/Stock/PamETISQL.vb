@@ -6,7 +6,7 @@ Imports System.Xml
 Imports System.IO
 
 Namespace stock
-Public Class PamETISQL
+Partial Public Class PamETISQL
 
     ''' <summary>
     ''' Declared As Object, so the property sets in Skin are late-bound and compile only with Option

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 Namespace Stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Pedidos
 	Inherits System.Windows.Forms.Form
 #Region "Windows Form Designer generated code "

@@ -6,7 +6,7 @@ Imports WinPopup
 Imports System.IO.MemoryStream
 Imports Funcion.FuncionGeneral
 Namespace Stock
-Public Class PendientesEnvio
+Partial Public Class PendientesEnvio
 
     Dim objProducto As New SentProducto.Producto()
     Dim sentPresupuesto As New SentPresupuesto2.Presupuesto()

@@ -5,7 +5,7 @@ Imports System.Data.SqlClient
 Imports System.ComponentModel
 
 Namespace Stock
-Public Class PlanillaAcopio
+Partial Public Class PlanillaAcopio
     Dim sentFuncion As New Funcion.Funcion
     Dim sentcadena As New Funcion.Cadenas
     Dim SentAcopio As New SentAcopio.Acopio

@@ -8,11 +8,14 @@ Imports System.Runtime.InteropServices
 Imports clases
 
 Namespace Stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class PlanillaAdelantosExcel
     Inherits System.Windows.Forms.Form
 
 
 #Region " Windows Form Designer generated code "
+
+    Private components As System.ComponentModel.IContainer
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -1070,5 +1073,32 @@ Partial Public Class PlanillaAdelantosExcel
 
 #End Region
 
+Friend WithEvents Button1 As System.Windows.Forms.Button
+Friend WithEvents Button2 As System.Windows.Forms.Button
+Friend WithEvents Button4 As System.Windows.Forms.Button
+Friend WithEvents ContextMenu1 As System.Windows.Forms.ContextMenu
+Friend WithEvents FolderBrowser As System.Windows.Forms.FolderBrowserDialog
+Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+Friend WithEvents Label11 As System.Windows.Forms.Label
+Friend WithEvents Label12 As System.Windows.Forms.Label
+Friend WithEvents Label13 As System.Windows.Forms.Label
+Friend WithEvents Label16 As System.Windows.Forms.Label
+Friend WithEvents Label17 As System.Windows.Forms.Label
+Friend WithEvents Label18 As System.Windows.Forms.Label
+Friend WithEvents Label19 As System.Windows.Forms.Label
+Friend WithEvents Label2 As System.Windows.Forms.Label
+Friend WithEvents Label20 As System.Windows.Forms.Label
+Friend WithEvents Label22 As System.Windows.Forms.Label
+Friend WithEvents Label27 As System.Windows.Forms.Label
+Friend WithEvents Label34 As System.Windows.Forms.Label
+Friend WithEvents Label41 As System.Windows.Forms.Label
+Friend WithEvents Label43 As System.Windows.Forms.Label
+Friend WithEvents Label5 As System.Windows.Forms.Label
+Friend WithEvents Label6 As System.Windows.Forms.Label
+Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+Friend WithEvents Panel1 As System.Windows.Forms.Panel
+Friend WithEvents Panel2 As System.Windows.Forms.Panel
+Friend WithEvents Panel3 As System.Windows.Forms.Panel
+Friend WithEvents RadioButton3 As System.Windows.Forms.RadioButton
 End Class
 End Namespace

@@ -9,7 +9,7 @@ Imports System.io
 Imports System.Configuration
 Imports QuaneRio
 Namespace Stock
-Public Class PlanillaOrdenTrabajo
+Partial Public Class PlanillaOrdenTrabajo
     Inherits System.Windows.Forms.Form
     Private SentImportarExtracto As New SentOTFennobex.Orden
     Dim directorio As String = ""

@@ -8,7 +8,7 @@ Imports System.Reflection
 Imports System.Drawing.Drawing2D
 
 Namespace Stock
-Public Class PorcInteresCuota
+Partial Public Class PorcInteresCuota
     Dim VentasConfig As New SentVentasConfig.SentVentasConfig
     Dim sentFuncion As New Funcion.Funcion
     Dim dtCodigo As DataTable

@@ -7,7 +7,7 @@ Imports stock.Principal
 Imports stock.MdBuscador
 
 Namespace stock
-Public Class PrecioVenta
+Partial Public Class PrecioVenta
     Inherits System.Windows.Forms.Form
     Dim sentFuncion As New Funcion.Funcion
     Dim sentPrecioVenta As New SentPrecioVenta.PrecioVenta

@@ -8,7 +8,7 @@ Namespace stock
 ''' Price maintenance form with two modes: browsing, which moves through DsMover, and editing, where
 ''' only Grabar and Cancelar work. The fields hold unbound copies of the current row.
 ''' </summary>
-Public Class Precios
+Partial Public Class Precios
     ''' <summary>
     ''' Set only by buscar_tabla when its dialog returns OK, and read by the "*" lookups right
     ''' after.

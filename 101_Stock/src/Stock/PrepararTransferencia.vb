@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class PrepararTransferencia
+Partial Public Class PrepararTransferencia
     Inherits System.Windows.Forms.Form
     Public color1 As System.Drawing.Color
     Public color2 As System.Drawing.Color

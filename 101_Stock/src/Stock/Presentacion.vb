@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class Presentacion
+Partial Public Class Presentacion
     Inherits System.Windows.Forms.Form
 
     Public Sub New()

@@ -1,8 +1,11 @@
 Imports WinPopup
 
 Namespace stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class PresupuestoVenta
     Inherits System.Windows.Forms.Form
+
+    Private components As System.ComponentModel.IContainer
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()

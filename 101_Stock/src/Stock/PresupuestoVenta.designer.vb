@@ -51,6 +51,34 @@ Partial Class PresupuestoVenta
     Friend WithEvents TextBox15 As TextBox
     Friend WithEvents TextBox16 As TextBox
     Friend WithEvents TxtMonedaTemp As TxtMoneda.TxtMoneda
+    Friend WithEvents Borrar1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Borrar2 As System.Windows.Forms.PictureBox
+    Friend WithEvents Copiar1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Copiar2 As System.Windows.Forms.PictureBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Nuevo1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Nuevo2 As System.Windows.Forms.PictureBox
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents Volcar1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Volcar2 As System.Windows.Forms.PictureBox
+    Friend WithEvents Zoom1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Zoom2 As System.Windows.Forms.PictureBox
 
 End Class
 End Namespace

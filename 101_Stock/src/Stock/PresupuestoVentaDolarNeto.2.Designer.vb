@@ -1,6 +1,9 @@
 Namespace stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class PresupuestoVentaDolarNeto
     Inherits System.Windows.Forms.Form
+
+    Private components As System.ComponentModel.IContainer
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  

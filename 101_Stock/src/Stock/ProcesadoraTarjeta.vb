@@ -3,7 +3,7 @@ Namespace Stock
 ''' Form for card processors. Navigation moves through dtCodigo, the list of codes for EmpCodigo,
 ''' and the fields show the detail fetched for the current code.
 ''' </summary>
-Public Class ProcesadoraTarjeta
+Partial Public Class ProcesadoraTarjeta
     Dim SentFeriados As New SentFeriados.Feriados
     ''' <summary>
     ''' True means dtCodigo must be refetched on the next VerificarDatos call. Save, cancel and

@@ -7,7 +7,7 @@ Imports System.Reflection
 Imports System.ComponentModel
 
 Namespace stock
-Public Class ProcesarInventario
+Partial Public Class ProcesarInventario
     Inherits System.Windows.Forms.Form
 
     Dim sentFuncion As New Funcion.Funcion

@@ -7,7 +7,7 @@ Imports SentVentas
 Imports FacturacionElectronica
 
 Namespace Stock
-Public Class ProcesarLoteFactura
+Partial Public Class ProcesarLoteFactura
     Inherits System.Windows.Forms.Form
 
     Dim Moneda As New Monedas

@@ -9,7 +9,7 @@ Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
 
 Namespace Stock
-Public Class ProcesarLoteNotaCredito
+Partial Public Class ProcesarLoteNotaCredito
     Private Moneda As New sentMonedas.Monedas
     Dim ds1, ds2 As DataSet
     Dim newRow1 As DataRow

@@ -13,7 +13,7 @@ Namespace Stock
 ''' date range, and sends the matches to the SET in one batch. Window state and gradient colours are
 ''' read from and written back to ElriVo.xml.
 ''' </summary>
-Public Class ProcesarLoteNotaDebito
+Partial Public Class ProcesarLoteNotaDebito
 
     Private Moneda As New sentMonedas.Monedas
     Private ds1, ds2 As DataSet

@@ -15,7 +15,7 @@ Namespace Stock
 ''' Selects electronic delivery notes and sends them in the background. ArmarCondicion builds the
 ''' filter into condicion, and ProcesarRegistros reads it.
 ''' </summary>
-Public Class ProcesarLoteRemision
+Partial Public Class ProcesarLoteRemision
 
     Dim Moneda As New Monedas
     Dim ds1, ds2 As DataSet

@@ -22,7 +22,7 @@ Namespace stock
 ''' Bulk-updates product costs from one currency to another at a direct rate, limited by optional
 ''' line, category and product ranges and by the source currency.
 ''' </summary>
-Public Class ProcesoActualizacionCostosCambio
+Partial Public Class ProcesoActualizacionCostosCambio
     Dim SentInformes As New Informes
 
     Dim sentFuncion As New Funcion.Funcion

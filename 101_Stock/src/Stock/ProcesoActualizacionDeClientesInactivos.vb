@@ -5,7 +5,7 @@ Imports SentActualizacionLimiteCredito
 Imports System.Data.SqlClient
 
 Namespace stock
-Public Class ProcesoActualizacionDeClientesInactivos
+Partial Public Class ProcesoActualizacionDeClientesInactivos
 
     Dim sentFuncion As New Funcion.Funcion()
     Dim sentsaldocliente As New SaldoCliente()

@@ -3,7 +3,7 @@ Imports System.Drawing.Drawing2D
 
 
 Namespace stock
-Public Class ProcesoActualizacionLimiteCredito
+Partial Public Class ProcesoActualizacionLimiteCredito
     Dim sentFuncion As New Funcion.Funcion
     Dim sentActualizacionLimiteCredito As New SentActualizacionLimiteCredito.ActualizacionLimiteCredito
     Dim condiciones As String = ""

@@ -14,7 +14,7 @@ Namespace stock
 ''' confirmation. In a range box, '*' opens a lookup; Enter and the arrow keys move between fields,
 ''' and Escape closes the form.
 ''' </summary>
-Public Class ProcesoActualizacionPrecio
+Partial Public Class ProcesoActualizacionPrecio
    Inherits System.Windows.Forms.Form
 #Region "Inicializar variables"
     Dim SentInformes As New SentInformes.Informes

@@ -2,7 +2,7 @@ Option Compare Text
 
 Imports SentActualizacionPrecio
 Namespace stock
-Public Class ProcesoActualizacionPrecioCambio
+Partial Public Class ProcesoActualizacionPrecioCambio
     Private SentInformes As New SentInformes.Informes
     Private sentFuncion As New Funcion.Funcion
     Private sentActualizacionPrecio As New ActualizacionPrecio

@@ -4,7 +4,7 @@ Imports System.IO
 Imports System.Reflection
 
 Namespace Stock
-Public Class ProcesoEliminarAjustes
+Partial Public Class ProcesoEliminarAjustes
     ''' <summary>
     ''' Filled by ArmarCondicion and read by EliminarAjustes. Empty until the first Procesar.
     ''' </summary>

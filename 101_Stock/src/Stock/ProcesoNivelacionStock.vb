@@ -1,6 +1,6 @@
 Imports Funcion.Funcion
 Namespace stock
-Public Class ProcesoNivelacionStock
+Partial Public Class ProcesoNivelacionStock
     Inherits System.Windows.Forms.Form
 
 #Region " Código generado por el Diseñador de Windows Forms "

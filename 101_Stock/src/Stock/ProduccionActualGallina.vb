@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports System.Xml
 
 Namespace Stock
-Public Class ProduccionActualGallina
+Partial Public Class ProduccionActualGallina
     Dim oSentProduccionPollo As New SentProduccionPollo.ProduccionPollo
     Dim Color1, Color2 As String
     Private dtProduccionActual As DataTable

@@ -6,7 +6,7 @@ Imports System.Reflection
 
 
 Namespace Stock
-Public Class ProduccionConfigHuevos
+Partial Public Class ProduccionConfigHuevos
     Inherits System.Windows.Forms.Form
 
     Dim ag As New SentProduccionConfig.ProduccionConfigHuevo

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class ProduccionDesdeReceta
+Partial Public Class ProduccionDesdeReceta
 
     Dim objProduccion As New SentProduccion.Produccion
 

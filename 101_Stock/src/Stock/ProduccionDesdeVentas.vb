@@ -9,7 +9,7 @@ Imports System.IO.Path
 #End Region
 
 Namespace Stock
-Public Class ProduccionDesdeVentas
+Partial Public Class ProduccionDesdeVentas
 
     'Accesos a Datos
     Dim accesoProduccion As New SentProduccion.Produccion

@@ -3,7 +3,7 @@ Imports System.Drawing.Drawing2D
 Imports BD.Gestion
 
 Namespace Stock
-Public Class ProduccionFinalizadaGallina
+Partial Public Class ProduccionFinalizadaGallina
     Inherits System.Windows.Forms.Form
 
     Dim sentProduccionPollo As New SentProduccionPollo.ProduccionPollo

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class ProduccionGraseriaConfig
+Partial Public Class ProduccionGraseriaConfig
     Dim ProduccionConfig As New SentProduccionGraseriaProduccion.ProduccionGraseriaProduccion
     Private CargarDatos As Boolean = True
     Private dtCodigo As DataTable

@@ -1,8 +1,11 @@
 Namespace stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class ProduccionIngresoProducto
     Inherits System.Windows.Forms.Form
 
 #Region "Código generado por el Diseñador de Windows Forms "
+    Private components As System.ComponentModel.IContainer
+
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(ProduccionIngresoProducto))

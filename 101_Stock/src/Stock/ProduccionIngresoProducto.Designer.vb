@@ -47,5 +47,6 @@ Partial Class ProduccionIngresoProducto
     Friend WithEvents Label16 As System.Windows.Forms.Label
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents cmdConsulta As System.Windows.Forms.Button
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
 End Class
 End Namespace

@@ -5,7 +5,7 @@ Imports System.IO
 Imports System.Drawing.Drawing2D
 Imports SentProduccionMataderoSub
 Namespace Stock
-Public Class ProduccionMataderoSubProductos
+Partial Public Class ProduccionMataderoSubProductos
     Inherits System.Windows.Forms.Form
 
     '-----------declaracion de variables-----------

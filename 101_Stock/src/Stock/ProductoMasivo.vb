@@ -4,7 +4,7 @@ Imports System.Xml
 Imports Reportes
 
 Namespace Stock
-Public Class ProductoMasivo
+Partial Public Class ProductoMasivo
     Inherits System.Windows.Forms.Form
 
     Dim objProducto As New SentProducto.Producto

@@ -5,7 +5,7 @@ Imports System.Xml
 Imports System.Drawing.Drawing2D
 Imports System.ComponentModel
 Namespace Stock
-Public Class ProductoReposicion
+Partial Public Class ProductoReposicion
     Inherits System.Windows.Forms.Form
     Dim sentcategoria As New SentCategoria.Categoria
     Dim CargarDatos As Boolean = True

@@ -3,7 +3,7 @@ Imports System.Xml
 Imports System.Reflection
 
 Namespace Stock
-Public Class ProductoStockEnFaltaImpresion2
+Partial Public Class ProductoStockEnFaltaImpresion2
     Dim i As Integer
     Dim condicion As String
     Dim orden As String

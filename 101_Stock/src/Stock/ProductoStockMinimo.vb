@@ -6,7 +6,7 @@ Namespace Stock
 ''' condition and a sort order, and keeps its window state and gradient colours in ElriVo.xml
 ''' beside the executable.
 ''' </summary>
-Public Class ProductoStockMinimo
+Partial Public Class ProductoStockMinimo
     Dim i As Integer
     Dim condicion As String
     Dim orden As String

@@ -3,7 +3,7 @@ Imports System.Xml
 Imports System.ComponentModel
 Imports LaMarvin.Windows
 Namespace Stock
-Public Class ProductosVariacionPrecio
+Partial Public Class ProductosVariacionPrecio
   Private tipo As Integer
   Private condicion As String
   Private orden As String

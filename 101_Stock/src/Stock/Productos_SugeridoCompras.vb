@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class Productos_SugeridoCompras
+Partial Public Class Productos_SugeridoCompras
 
     Inherits System.Windows.Forms.Form
 

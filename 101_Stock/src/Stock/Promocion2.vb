@@ -1,6 +1,6 @@
 Imports vb = Microsoft.VisualBasic
 Namespace Stock
-Public Class Promocion2
+Partial Public Class Promocion2
     Dim SentComprobante As New SentTipoComprobante.TipoComprobante
     Dim SentPromocion As New SentPromocion.Sentpromocion
     Dim SentMantenimientoPrecio As New sentMantenimientoPrecio.sentMantenimientoPrecio

@@ -3,7 +3,7 @@ Imports System.Xml
 Imports System.Reflection
 
 Namespace stock
-Public Class PropuestaVentaTarjetas
+Partial Public Class PropuestaVentaTarjetas
 
     Private SentInformes As New SentInformes.Informes
     Private sentFuncion As New Funcion.Funcion

@@ -11,7 +11,7 @@ Namespace Stock
 ''' 8-digit timbrado, a validity window, a 6-digit branch plus issue point, and a Desde/Hasta
 ''' invoice range whose numbers start with that point.
 ''' </summary>
-Public Class ProveedorTimbrado
+Partial Public Class ProveedorTimbrado
     Inherits System.Windows.Forms.Form
 #Region " Int's y Clases "
     Private SentRangoComprobante As New SentRangoComprobante.RangoComprobante

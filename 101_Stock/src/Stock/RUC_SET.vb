@@ -11,7 +11,7 @@ Imports System.Drawing.Printing
 Imports System.Security
 Imports System.Runtime.InteropServices
 Namespace Stock
-Public Class RUC_SET
+Partial Public Class RUC_SET
     'CABECERA - INICIO
     Dim sentCliente As New SentClientes.Clientes
 

@@ -4,7 +4,7 @@ Imports System.Xml
 Imports System.IO
 Imports System.Reflection
 Namespace stock
-Public Class RangoAcumuladosPorVendedor
+Partial Public Class RangoAcumuladosPorVendedor
     Inherits System.Windows.Forms.Form
 
     ' variables de uso general en la clase

@@ -5,7 +5,7 @@ Imports System.Reflection
 Imports System.IO
 Imports Microsoft.Office.Interop
 Namespace Stock
-Public Class RangoAdelantoSubAgente
+Partial Public Class RangoAdelantoSubAgente
     Dim condicion As String
     Dim condicionVenta As String
     Dim Color1 As String

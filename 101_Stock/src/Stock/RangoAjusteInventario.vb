@@ -3,7 +3,7 @@ Option Explicit On
 Imports Reportes
 Imports BD.Seguridad
 Namespace Stock
-Public Class RangoAjusteInventario
+Partial Public Class RangoAjusteInventario
     Inherits System.Windows.Forms.Form
 
     Dim condiciones As String = ""

@@ -7,7 +7,7 @@ Imports System.IO
 Imports System.Xml
 Imports SentInformes
 Namespace stock
-Public Class RangoAntiguedadStock
+Partial Public Class RangoAntiguedadStock
     Inherits System.Windows.Forms.Form
     Private SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

@@ -8,7 +8,7 @@ Namespace stock
 ''' Filter screen for the discounted products report. It checks the ranges, builds condiciones for
 ''' ControlCargaVentas and keeps window state and colours in ElriVo.xml.
 ''' </summary>
-Public Class RangoBonificados
+Partial Public Class RangoBonificados
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     Dim condiciones As String = ""

@@ -10,7 +10,7 @@ Namespace Stock
 ''' payment-type radio buttons. The hidden boxes and labels are still cleared, looked up and passed
 ''' to the report.
 ''' </summary>
-Public Class RangoCargaDiaria
+Partial Public Class RangoCargaDiaria
     Inherits System.Windows.Forms.Form
 
     Dim SentSucursal As New SentSucursal.Sucursal

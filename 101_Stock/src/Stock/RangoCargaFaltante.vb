@@ -7,7 +7,7 @@ Imports System.Data.SqlClient
 Imports System.Xml
 Imports System.IO
 Namespace Stock
-Public Class RangoCargaFaltante
+Partial Public Class RangoCargaFaltante
     Private SentSucursal As New SentSucursal.Sucursal
     Private SentCliente As New SentClientes.Clientes
 

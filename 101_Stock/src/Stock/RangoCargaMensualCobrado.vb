@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Xml
 Imports CrystalDecisions.CrystalReports.Engine
 Namespace Stock
-Public Class RangoCargaMensualCobrado
+Partial Public Class RangoCargaMensualCobrado
     Inherits System.Windows.Forms.Form
 
     Dim SentSucursal As New SentSucursal.Sucursal

@@ -2,7 +2,7 @@ Option Strict Off
 Imports System.Data.SqlClient
 Imports System.Xml
 Namespace Stock
-Public Class RangoCargaMensualTotal
+Partial Public Class RangoCargaMensualTotal
     Dim SentSucursal As New SentSucursal.Sucursal
     Dim SentCliente As New SentClientes.Clientes
     ''' <summary>

@@ -6,7 +6,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 Imports Funcion.Funcion
 Imports SentInformes.Informes
 Namespace stock
-Public Class RangoChequesEspeciales
+Partial Public Class RangoChequesEspeciales
     Inherits System.Windows.Forms.Form
     Private SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

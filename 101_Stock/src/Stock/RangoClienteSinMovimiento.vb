@@ -6,7 +6,7 @@ Namespace Stock
 ''' Filter form for the report of customers with no activity. It builds a SQL condition fragment and
 ''' an order column from the fields and opens the Crystal report in a new viewer.
 ''' </summary>
-Public Class RangoClienteSinMovimiento
+Partial Public Class RangoClienteSinMovimiento
     Private tipo As Integer
     Dim condicion As String
     Dim orden As String

@@ -3,7 +3,7 @@ Namespace Stock
 ''' Report form for collections entered in the chosen month against sales dated before that month,
 ''' filtered by collector and tax zone ranges.
 ''' </summary>
-Public Class RangoCobranzasMesAnterior
+Partial Public Class RangoCobranzasMesAnterior
 
     Dim SentSucursal As New Global.SentSucursal.Sucursal
     Dim SentCliente As New Global.SentClientes.Clientes

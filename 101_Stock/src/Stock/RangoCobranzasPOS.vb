@@ -8,7 +8,7 @@ Imports System.Xml
 
 
 Namespace Stock
-Public Class RangoCobranzasPOS
+Partial Public Class RangoCobranzasPOS
     Inherits System.Windows.Forms.Form
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

@@ -15,7 +15,7 @@ Namespace stock
 ''' Commission report form: vendor, receipt-date and commission-date ranges plus report currency and
 ''' rate. Window state and gradient colours are kept in ElriVo.xml.
 ''' </summary>
-Public Class RangoCobranzasVendedorVenta
+Partial Public Class RangoCobranzasVendedorVenta
     Private SentInformes As New SentInformes.Informes
     Private sentFuncion As New Funcion.Funcion
     Private condiciones As String = ""

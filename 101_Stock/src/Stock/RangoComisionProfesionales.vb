@@ -9,7 +9,7 @@ Imports CrystalDecisions.ReportSource
 Imports CrystalDecisions.Shared
 
 Namespace stock
-Public Class RangoComisionProfesionales
+Partial Public Class RangoComisionProfesionales
     Private SentInformes As New SentInformes.Informes
     Private ReadOnly sentFuncion As New Funcion.Funcion
     Private condiciones As String = ""

@@ -10,7 +10,7 @@ Namespace Stock
 ''' fragments and passes them to informe.infRangoComisionSubAgente, either for the Crystal report or
 ''' for the Excel export.
 ''' </summary>
-Public Class RangoComisionSubAgente
+Partial Public Class RangoComisionSubAgente
 
     '*****************************************************************************************************'
     'DIM varias

@@ -9,7 +9,7 @@ Namespace Stock
 ''' Filter form for the sub-agent commission report. It turns the screen fields into SQL fragments,
 ''' and the same fragments feed both the printable report and the spreadsheet export.
 ''' </summary>
-Public Class RangoComisionSubAgente_control
+Partial Public Class RangoComisionSubAgente_control
     ''' <summary>
     ''' condicion, condicioncompra and condicioncobro each hold zero or more clauses that start with
     ''' AND, so they can be appended after an existing WHERE. An empty string means no filter.

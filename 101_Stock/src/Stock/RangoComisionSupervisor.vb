@@ -13,7 +13,7 @@ Imports CrystalDecisions.ReportSource
 Imports CrystalDecisions.Shared
 Imports BD.BD
 Namespace Stock
-Public Class RangoComisionSupervisor
+Partial Public Class RangoComisionSupervisor
     Inherits System.Windows.Forms.Form
     Dim condicion As String
     Dim condicionDevolucion As String

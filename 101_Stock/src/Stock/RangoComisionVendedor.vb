@@ -4,7 +4,7 @@ Imports CrystalDecisions.Shared
 Imports CrystalDecisions.CrystalReports.Engine
 
 Namespace stock
-Public Class RangoComisionVendedor
+Partial Public Class RangoComisionVendedor
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     ''' <summary>

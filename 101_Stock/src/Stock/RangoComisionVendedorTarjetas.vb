@@ -3,7 +3,7 @@ Imports System.Xml
 Imports System.Reflection
 
 Namespace Stock
-Public Class RangoComisionVendedorTarjetas
+Partial Public Class RangoComisionVendedorTarjetas
     ''' <summary>
     ''' condicion is rebuilt by ArmarCondicion on every Mostrar click.
     ''' </summary>

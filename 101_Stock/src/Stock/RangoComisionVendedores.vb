@@ -18,7 +18,7 @@ Namespace stock
 ''' Validaciones and condiciones has been rebuilt. Window state and the two gradient colours are
 ''' read from ElriVo.xml on load and written back on closing.
 ''' </summary>
-Public Class RangoComisionVendedores
+Partial Public Class RangoComisionVendedores
     Inherits System.Windows.Forms.Form
 Dim SentInformes As New SentInformes.Informes
 Dim sentFuncion As New Funcion.Funcion

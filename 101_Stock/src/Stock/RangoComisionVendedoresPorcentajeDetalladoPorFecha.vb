@@ -14,7 +14,7 @@ Namespace stock
 ''' date range, the report currency and its rate, and a collection day limit, and turns the ranges
 ''' into condition text for sales and for returns.
 ''' </summary>
-Public Class RangoComisionVendedoresPorcentajeDetalladoPorFecha
+Partial Public Class RangoComisionVendedoresPorcentajeDetalladoPorFecha
     Inherits System.Windows.Forms.Form
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.Xml
 Namespace stock
-Public Class RangoCompraCliente
+Partial Public Class RangoCompraCliente
     Private SentInformes As New SentInformes.Informes 'Objeto SentInformes.Informes
     Private sentFuncion As New Funcion.Funcion
     Dim condiciones As String = ""

@@ -10,7 +10,7 @@ Namespace stock
 ''' Report filter screen for the cost of purchased products over a date range, a branch range and a
 ''' currency with its rate.
 ''' </summary>
-Public Class RangoCompraCostoProducto
+Partial Public Class RangoCompraCostoProducto
     Inherits System.Windows.Forms.Form
     Dim SentInformes As New SentInformes.Informes()
     Dim sentFuncion As New Funcion.Funcion()

@@ -35,6 +35,15 @@ Partial Public Class RangoCompraCuentaCosto
     Friend WithEvents TxtConta1 As TxtConta.TxtConta
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents BottomRightColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents cmdLimpiar As System.Windows.Forms.Button
+    Friend WithEvents FlatRadioButton8 As vbWindowsUI.FlatRadioButton
+    Friend WithEvents FlatRadioButton9 As vbWindowsUI.FlatRadioButton
+    Friend WithEvents MonthCalendar1 As System.Windows.Forms.MonthCalendar
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents TextBox14 As System.Windows.Forms.TextBox
+    Friend WithEvents TopLeftColor As LaMarvin.Windows.Forms.ColorPicker
 
     ''' <summary>
     ''' Swallows any key not in StringCadena. Enter moves on to the end account, and '*' opens the

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports CrystalDecisions.CrystalReports.Engine
 Namespace Stock
-Public Class RangoComprasIVA
+Partial Public Class RangoComprasIVA
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     Dim condiciones As String = ""

@@ -11,7 +11,7 @@ Namespace Stock
 ''' SQL condition string and opens the report in a maximised viewer. Window state and gradient
 ''' colours persist in ElriVo.xml next to the assembly.
 ''' </summary>
-Public Class RangoComprasRealizadas
+Partial Public Class RangoComprasRealizadas
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     Dim Color1, Color2 As String

@@ -2,7 +2,7 @@ Imports BD.BD
 Imports Funcion.Funcion
 
 Namespace Stock
-Public Class RangoComprasSaldoFavor
+Partial Public Class RangoComprasSaldoFavor
     Dim Color1 As String
     Dim Color2 As String
     Dim condicion As String

@@ -18,7 +18,7 @@ Namespace stock
 ''' them into an SQL filter and prints the matching vouchers straight to the printer in
 ''' nomImpresora.
 ''' </summary>
-Public Class RangoComprobante
+Partial Public Class RangoComprobante
     Inherits System.Windows.Forms.Form
 
 #Region " Código generado por el Diseñador de Windows Forms "

@@ -13,7 +13,7 @@ Namespace Stock
 ''' branches TextBox1/TextBox10, voucher types TextBox5/TextBox6, validity dates TextBox3/TextBox4,
 ''' salespeople TextBox11/TextBox12. An empty end leaves that side of the range open.
 ''' </summary>
-Public Class RangoComprobantesVendedores
+Partial Public Class RangoComprobantesVendedores
     Inherits System.Windows.Forms.Form
 
     Dim SentInformes As New SentInformes.Informes

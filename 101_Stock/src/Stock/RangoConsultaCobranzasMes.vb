@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class RangoConsultaCobranzasMes
+Partial Public Class RangoConsultaCobranzasMes
 
 #Region "Declaraciones"
     Private SentSucursal As New SentSucursal.Sucursal

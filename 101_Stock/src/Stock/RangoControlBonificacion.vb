@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class RangoControlBonificacion
+Partial Public Class RangoControlBonificacion
 
     Private Sub RangoControlBonificacion_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = "Rango Control Bonificacion"

@@ -6,7 +6,7 @@ Namespace stock
 ''' condition string and opens the report. The currency number sits in TextBox5 with its code in
 ''' Tag, and the rate sits in TxtMoneda1.
 ''' </summary>
-Public Class RangoControlCargaIngProductoTerminado
+Partial Public Class RangoControlCargaIngProductoTerminado
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     Dim condiciones As String = ""

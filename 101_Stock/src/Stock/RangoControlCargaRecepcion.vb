@@ -9,7 +9,7 @@ Namespace stock
 ''' Filter window for the receipt entry-check report. It builds an SQL condition from the ranges
 ''' entered and keeps its window state and colours in ElriVo.xml.
 ''' </summary>
-Public Class RangoControlCargaRecepcion
+Partial Public Class RangoControlCargaRecepcion
     Private SentInformes As New SentInformes.Informes
     Private sentFuncion As New Funcion.Funcion
     Dim condiciones As String = ""

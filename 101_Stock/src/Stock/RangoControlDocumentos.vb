@@ -6,7 +6,7 @@ Imports System.Runtime.InteropServices
 Imports System.IO
 Imports System.Xml
 Namespace stock
-Public Class RangoControlDocumentos
+Partial Public Class RangoControlDocumentos
 
     Private SentInformes As New SentInformes.Informes
     Private sentFuncion As New Funcion.Funcion

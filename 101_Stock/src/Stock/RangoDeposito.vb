@@ -13,7 +13,7 @@ Namespace Stock
 ''' a blank side leaves that end open. The filter is built as SQL text in condicion and handed to
 ''' the report together with the description labels.
 ''' </summary>
-Public Class RangoDeposito
+Partial Public Class RangoDeposito
 
     Inherits System.Windows.Forms.Form
 

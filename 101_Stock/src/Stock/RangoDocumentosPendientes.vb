@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports System.Xml
 Imports CrystalDecisions.CrystalReports.Engine
 Namespace Stock
-Public Class RangoDocumentosPendientes
+Partial Public Class RangoDocumentosPendientes
     Inherits System.Windows.Forms.Form
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

@@ -14,7 +14,7 @@ Namespace stock
 ''' comprobante TextBox16/TextBox15, and fecha TextBox2/TextBox13. Enter and the arrow keys move
 ''' through the pairs in that order.
 ''' </summary>
-Public Class RangoEntregaMerca
+Partial Public Class RangoEntregaMerca
     Inherits System.Windows.Forms.Form
     Private SentInformes As New SentInformes.Informes
     Private sentFuncion As New Funcion.Funcion()

@@ -13,7 +13,7 @@ Namespace stock
 ''' arrow keys move along the screen, and Mostrar validates, builds condiciones and opens the
 ''' report.
 ''' </summary>
-Public Class RangoEntregaMercaDup
+Partial Public Class RangoEntregaMercaDup
     Inherits System.Windows.Forms.Form
 #Region "Inicio"
     Dim SentInformes As New SentInformes.Informes

@@ -15,7 +15,7 @@ Imports System
 
 
 Namespace stock
-Public Class RangoEstadisticoCompraVentaAnual
+Partial Public Class RangoEstadisticoCompraVentaAnual
     Inherits System.Windows.Forms.Form
     Private SentInformes As New SentInformes.Informes
     Private sentFuncion As New Funcion.Funcion

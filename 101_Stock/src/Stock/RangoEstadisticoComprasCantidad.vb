@@ -13,7 +13,7 @@ Namespace stock
 ''' rate and detail mode, builds condiciones and the period, and remembers window state and gradient
 ''' colours between sessions.
 ''' </summary>
-Public Class RangoEstadisticoComprasCantidad
+Partial Public Class RangoEstadisticoComprasCantidad
     Private SentInformes As New SentInformes.Informes
     Private sentFuncion As New Funcion.Funcion
     ''' <summary>

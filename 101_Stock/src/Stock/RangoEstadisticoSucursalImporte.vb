@@ -7,7 +7,7 @@ Imports System.ComponentModel
 Imports System.Xml
 
 Namespace stock
-Public Class RangoEstadisticoSucursalImporte
+Partial Public Class RangoEstadisticoSucursalImporte
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     Dim condiciones As String = ""

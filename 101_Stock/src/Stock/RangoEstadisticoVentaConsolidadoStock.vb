@@ -4,7 +4,7 @@ Namespace stock
 ''' pair of text boxes with a description label beside each box. "*" in a box opens a search dialog,
 ''' Enter and the arrow keys move along the boxes, and Esc closes the form.
 ''' </summary>
-Public Class RangoEstadisticoVentaConsolidadoStock
+Partial Public Class RangoEstadisticoVentaConsolidadoStock
     Private ann As New Funcion.Sistema
     Private CargarDatos As Boolean = True
     Dim ds As New DataSet

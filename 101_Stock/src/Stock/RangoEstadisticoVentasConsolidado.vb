@@ -6,7 +6,7 @@ Namespace stock
 ''' Tag, the visible number in Text and the description in the label beside it. The conditions and
 ''' the report data are built from the visible numbers.
 ''' </summary>
-Public Class RangoEstadisticoVentasConsolidado
+Partial Public Class RangoEstadisticoVentasConsolidado
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     Dim condiciones As String = ""

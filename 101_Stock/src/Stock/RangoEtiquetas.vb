@@ -8,7 +8,7 @@ Namespace Stock
 ''' are printed ordered by number or name. Window state and the two gradient colours are kept in
 ''' ElriVo.xml between sessions.
 ''' </summary>
-Public Class RangoEtiquetas
+Partial Public Class RangoEtiquetas
     Private SentSucursal As New SentSucursal.Sucursal
     Private SentCliente As New SentClientes.Clientes
 

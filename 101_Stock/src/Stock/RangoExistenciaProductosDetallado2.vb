@@ -5,7 +5,7 @@ Namespace Stock
 ''' and the label beside each box shows its description. The same filters drive both the Crystal
 ''' report and the Excel export.
 ''' </summary>
-Public Class RangoExistenciaProductosDetallado2
+Partial Public Class RangoExistenciaProductosDetallado2
     Dim i As Integer
     Dim condicion As String
     Dim orden As String

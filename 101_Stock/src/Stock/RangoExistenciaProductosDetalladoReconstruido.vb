@@ -11,7 +11,7 @@ Namespace Stock
 ''' date, plus a cut-off date. From them it builds a SQL condition and a sort suffix, then shows the
 ''' rebuilt detailed stock report or exports it to Excel.
 ''' </summary>
-Public Class RangoExistenciaProductosDetalladoReconstruido
+Partial Public Class RangoExistenciaProductosDetalladoReconstruido
     Inherits System.Windows.Forms.Form
 
     Private i As Integer

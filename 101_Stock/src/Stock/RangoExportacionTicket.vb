@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class RangoExportacionTicket
+Partial Public Class RangoExportacionTicket
     Dim banExportar As Int64 = 0
 
     Dim Loco As New SentVentas.Ventas

@@ -8,7 +8,7 @@ Imports System.IO
 Imports System.ComponentModel
 
 Namespace Stock
-Public Class RangoFacPendCobroDir
+Partial Public Class RangoFacPendCobroDir
     Inherits System.Windows.Forms.Form
 
     Dim SentSucursal As New Sucursal

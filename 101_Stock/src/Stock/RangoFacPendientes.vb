@@ -4,7 +4,7 @@ Namespace Stock
 ''' and opens the report in a viewer. It also paints its own gradient background and keeps its
 ''' window state and colours in ElriVo.xml.
 ''' </summary>
-Public Class RangoFacPendientes
+Partial Public Class RangoFacPendientes
     Inherits System.Windows.Forms.Form
 
     Dim SentSucursal As New SentSucursal.Sucursal

@@ -2,7 +2,7 @@ Imports System.Xml
 Imports System.IO
 Imports System.Reflection
 Namespace Stock
-Public Class RangoFacPendientesCierre
+Partial Public Class RangoFacPendientesCierre
     Inherits System.Windows.Forms.Form
     Private SentSucursal As New SentSucursal.Sucursal
     Private SentCliente As New SentClientes.Clientes

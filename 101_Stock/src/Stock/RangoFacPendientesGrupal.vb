@@ -9,7 +9,7 @@ Imports CrystalDecisions.ReportSource
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 Namespace Stock
-Public Class RangoFacPendientesGrupal
+Partial Public Class RangoFacPendientesGrupal
     Dim SentSucursal As New SentSucursal.Sucursal
     Dim SentCliente As New SentClientes.Clientes
     Dim dtZona As DataTable

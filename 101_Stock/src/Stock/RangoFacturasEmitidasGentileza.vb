@@ -11,7 +11,7 @@ Namespace stock
 ''' window state and gradient colours in ElriVo.xml. Maximised state is stored under
 ''' "RangoFacturasEmitidasResumido" and the colours under the same key plus Color1/Color2.
 ''' </summary>
-Public Class RangoFacturasEmitidasGentileza
+Partial Public Class RangoFacturasEmitidasGentileza
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     Dim decimales, canDecimales As Integer

@@ -6,7 +6,7 @@ Namespace stock
 ''' Filter window for the summarized issued-invoice report. ArmarCondicion turns the field values
 ''' into the SQL fragments held in condiciones and condicionesDEV.
 ''' </summary>
-Public Class RangoFacturasEmitidasResumido
+Partial Public Class RangoFacturasEmitidasResumido
 
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

@@ -6,7 +6,7 @@ Namespace stock
 ''' and an empty field leaves that bound open. '*' in a code field opens a lookup, Enter moves to
 ''' the next field and Escape closes the form.
 ''' </summary>
-Public Class RangoFacturasPendientesconCondicion
+Partial Public Class RangoFacturasPendientesconCondicion
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     ''' <summary>

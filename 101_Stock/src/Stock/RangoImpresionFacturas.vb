@@ -19,7 +19,7 @@ Imports System.Drawing.Color
 Imports System.Drawing.Printing
 
 Namespace Stock
-Public Class RangoImpresionFacturas
+Partial Public Class RangoImpresionFacturas
     Dim SentInformes As New Informes
     Dim sentFuncion As New Funcion.Funcion
     Dim condiciones As String = ""

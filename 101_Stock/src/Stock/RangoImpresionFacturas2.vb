@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports System.Data.SqlClient
 Imports System.Drawing.Printing
 Namespace Stock
-Public Class RangoImpresionFacturas2
+Partial Public Class RangoImpresionFacturas2
     Inherits System.Windows.Forms.Form
     Dim SentInformes As SentInformes.Informes = New SentInformes.Informes
     Dim sentFuncion As Funcion.Funcion = New Funcion.Funcion

@@ -4,7 +4,7 @@ Imports System.IO
 Imports System.Reflection
 
 Namespace Stock
-Public Class RangoImpresionTicket
+Partial Public Class RangoImpresionTicket
 
     Inherits System.Windows.Forms.Form
     Dim banExportar As Long = 0

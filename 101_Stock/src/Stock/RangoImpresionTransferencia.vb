@@ -8,7 +8,7 @@ Imports CrystalDecisions.Shared
 
 
 Namespace Stock
-Public Class RangoImpresionTransferencia
+Partial Public Class RangoImpresionTransferencia
     Inherits System.Windows.Forms.Form
 #Region " Código generado por el Diseñador de Windows Forms "
 

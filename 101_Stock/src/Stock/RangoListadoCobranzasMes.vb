@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports System.Xml
 Imports System.Data
 Namespace Stock
-Public Class RangoListadoCobranzasMes
+Partial Public Class RangoListadoCobranzasMes
     Inherits System.Windows.Forms.Form
     Dim SentSucursal As New SentSucursal.Sucursal
     Dim SentCliente As New SentClientes.Clientes

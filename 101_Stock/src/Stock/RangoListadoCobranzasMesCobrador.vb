@@ -6,7 +6,7 @@ Imports Stock.Reportes
 Imports CrystalDecisions.Shared
 Imports CrystalDecisions.CrystalReports.Engine
 Namespace Stock
-Public Class RangoListadoCobranzasMesCobrador
+Partial Public Class RangoListadoCobranzasMesCobrador
     Dim SentSucursal As New SentSucursal.Sucursal
     Dim SentCliente As New SentClientes.Clientes
     Dim dtZona As DataTable

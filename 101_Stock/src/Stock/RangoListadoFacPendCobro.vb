@@ -5,7 +5,7 @@ Namespace Stock
 ''' range, TextBox15 and the AM/PM/all choice are visible. The other boxes are hidden in the
 ''' designer, but their labels are still passed to the report queries.
 ''' </summary>
-Public Class RangoListadoFacPendCobro
+Partial Public Class RangoListadoFacPendCobro
 
     Dim SentSucursal As New SentSucursal.Sucursal
     Dim SentCliente As New SentClientes.Clientes

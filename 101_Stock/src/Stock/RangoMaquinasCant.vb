@@ -1,6 +1,6 @@
 Imports System.Xml
 Namespace Stock
-Public Class RangoMaquinasCant
+Partial Public Class RangoMaquinasCant
     Dim dtZona, DtZona2 As DataTable
     Dim newRow1 As DataRow
     Dim SentSucursal As SentSucursal.Sucursal = New SentSucursal.Sucursal()

@@ -6,7 +6,7 @@ Imports System.Drawing.Drawing2D
 
 
 Namespace Stock
-Public Class RangoMaquinasCliente
+Partial Public Class RangoMaquinasCliente
     Private SentSucursal As New SentSucursal.Sucursal
     Private SentCliente As New SentClientes.Clientes
     Dim dtZona As DataTable

@@ -6,7 +6,7 @@ Imports System.IO
 Imports System.Xml
 Imports System.Xml.XPath
 Namespace Stock
-Public Class RangoMaquinasDefinidas
+Partial Public Class RangoMaquinasDefinidas
 
     ' -----------CLASES------------
     Dim Moneda As New sentMonedas.Monedas

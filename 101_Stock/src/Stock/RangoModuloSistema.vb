@@ -1,7 +1,7 @@
 Imports System.Drawing.Drawing2D
 
 Namespace stock
-Public Class RangoModuloSistema
+Partial Public Class RangoModuloSistema
     Inherits System.Windows.Forms.Form
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

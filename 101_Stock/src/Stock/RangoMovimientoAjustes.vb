@@ -1,5 +1,5 @@
 Namespace stock
-Public Class RangoMovimientoAjustes
+Partial Public Class RangoMovimientoAjustes
     Inherits System.Windows.Forms.Form
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

@@ -5,7 +5,7 @@ Imports System.Drawing.Drawing2D
 Imports Funcion.Funcion
 Imports Funcion.Sistema
 Namespace stock
-Public Class RangoMovimientoDevolucion
+Partial Public Class RangoMovimientoDevolucion
     Inherits System.Windows.Forms.Form
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

@@ -7,7 +7,7 @@ Namespace stock
 ''' product, supplier and return date, a currency and its rate, and three sort criteria. Window
 ''' state and gradient colors are kept in ElriVo.xml.
 ''' </summary>
-Public Class RangoMovimientoDevolucionCompras
+Partial Public Class RangoMovimientoDevolucionCompras
     Dim SentInformes As Informes = New Informes
     Dim sentFuncion As New Funcion.Funcion
     Dim condiciones As String = ""

@@ -8,7 +8,7 @@ Namespace stock
 ''' currency and rate, and up to three sort columns. Window state and background colours persist in
 ''' OndaNet.xml.
 ''' </summary>
-Public Class RangoMovimientoInventario
+Partial Public Class RangoMovimientoInventario
     Inherits System.Windows.Forms.Form
 
     Private SentInformes As New SentInformes.Informes

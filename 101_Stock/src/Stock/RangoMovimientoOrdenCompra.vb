@@ -11,7 +11,7 @@ Namespace stock
 ''' A range form for the purchase-order movement report. It builds a WHERE fragment in condiciones
 ''' and an ORDER BY suffix in orden, then calls ControlOrdenCompras.
 ''' </summary>
-Public Class RangoMovimientoOrdenCompra
+Partial Public Class RangoMovimientoOrdenCompra
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     ''' <summary>

@@ -9,7 +9,7 @@ Namespace stock
 ''' Range screen for the import-order report. Mostrar validates the ranges, builds condiciones and
 ''' orden, then calls ControlOrdenCompras.
 ''' </summary>
-Public Class RangoMovimientoPedidoImportacion
+Partial Public Class RangoMovimientoPedidoImportacion
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     ''' <summary>

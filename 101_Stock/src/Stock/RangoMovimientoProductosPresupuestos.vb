@@ -1,5 +1,5 @@
 Namespace stock
-Public Class RangoMovimientoProductosPresupuestos
+Partial Public Class RangoMovimientoProductosPresupuestos
     Inherits System.Windows.Forms.Form
 
     Private SentInformes As New SentInformes.Informes

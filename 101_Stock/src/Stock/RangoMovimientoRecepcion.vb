@@ -2,7 +2,7 @@ Option Compare Text
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 Namespace stock
-Public Class RangoMovimientoRecepcion
+Partial Public Class RangoMovimientoRecepcion
     Inherits System.Windows.Forms.Form
 
     Dim SentInformes As New SentInformes.Informes

@@ -8,7 +8,7 @@ Namespace stock
 ''' description, voucher type and date, plus a report currency with its rate and up to three sort
 ''' columns.
 ''' </summary>
-Public Class RangoMovimientosExtraordinarios
+Partial Public Class RangoMovimientosExtraordinarios
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     Dim condiciones As String = ""

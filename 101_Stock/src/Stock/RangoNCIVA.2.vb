@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports System.IO
 Imports Stock.MdBuscador
 Namespace Stock
-Public Class RangoNCIVA
+Partial Public Class RangoNCIVA
     Dim SentInformes As New SentInformes.Informes()
     Dim sentFuncion As New Funcion.Funcion
     Dim condiciones As String = ""

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class RangoPagoIVA
+Partial Public Class RangoPagoIVA
     Dim i As Integer
     Dim condicion, orden As String
     Dim tipo, canDecimales As Integer

@@ -11,7 +11,7 @@ Namespace stock
 ''' ORDER BY from the ranges and sort keys, and keeps window state and background colours in
 ''' ElriVo.xml.
 ''' </summary>
-Public Class RangoPedidosporArticulo
+Partial Public Class RangoPedidosporArticulo
     Inherits System.Windows.Forms.Form
     'Variable de clase
     Dim SentInformes As New SentInformes.Informes

@@ -1,6 +1,6 @@
 Imports System.Xml
 Namespace stock
-Public Class RangoPedidosporClienteArticulo
+Partial Public Class RangoPedidosporClienteArticulo
     Dim SentInformes As SentInformes.Informes = New SentInformes.Informes
     Dim sentFuncion As Funcion.Funcion = New Funcion.Funcion
     Dim condiciones As String = ""

@@ -7,7 +7,7 @@ Namespace stock
 ''' Filter window for the monthly per-branch sheet. It holds two SQL fragments, one for receipts and
 ''' one for sales, rebuilt on each Mostrar click.
 ''' </summary>
-Public Class RangoPlanillaMensual
+Partial Public Class RangoPlanillaMensual
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     Dim condicionesIngreso As String

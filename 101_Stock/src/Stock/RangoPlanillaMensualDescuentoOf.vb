@@ -4,7 +4,7 @@ Imports System.Drawing
 Imports System.Drawing.Drawing2D
 
 Namespace stock
-Public Class RangoPlanillaMensualDescuentoOf
+Partial Public Class RangoPlanillaMensualDescuentoOf
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     Dim condicionesIngreso, condicionesVenta As String

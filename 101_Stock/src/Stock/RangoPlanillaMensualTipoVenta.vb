@@ -9,7 +9,7 @@ Imports CrystalDecisions.Shared
 Imports System.Windows.Forms.DialogResult
 
 Namespace stock
-Public Class RangoPlanillaMensualTipoVenta
+Partial Public Class RangoPlanillaMensualTipoVenta
 
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

@@ -1,6 +1,6 @@
 Imports System.IO
 Namespace Stock
-Public Class RangoPlanillaRendicionCaja
+Partial Public Class RangoPlanillaRendicionCaja
     Private Color1 As String
     Private Color2 As String
     Private condicionesIngreso As String = ""

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class RangoProductoPorSucursalDep
+Partial Public Class RangoProductoPorSucursalDep
     Dim i As Integer
     Dim condicion As String
     Dim orden As String

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class RangoProductosNoInventariados
+Partial Public Class RangoProductosNoInventariados
 
     Public Sub New()
         MyBase.New()

@@ -7,7 +7,7 @@ Imports System.Drawing.Drawing2D
 Imports Funcion
 
 Namespace stock
-Public Class RangoProductosPorReferencia
+Partial Public Class RangoProductosPorReferencia
     Dim SentInformes As New SentInformes.Informes
     Dim sentsucursal As New SentSucursal.Sucursal
     Dim sentFuncion As New Funcion.Funcion

@@ -3,7 +3,7 @@ Imports LaMarvin.Windows.Forms
 Imports CrystalDecisions.CrystalReports.Engine
 
 Namespace Stock
-Public Class RangoPromociones
+Partial Public Class RangoPromociones
     Private SentSucursal As New SentSucursal.Sucursal
     Private Sentpromocion As New SentPromocion.Sentpromocion
 

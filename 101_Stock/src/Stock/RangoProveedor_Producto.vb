@@ -1,7 +1,7 @@
 Imports System.Xml
 Imports System.IO
 Namespace Stock
-Public Class RangoProveedor_Producto
+Partial Public Class RangoProveedor_Producto
     Dim SentSucursal As New SentSucursal.Sucursal
     Dim SentCliente As New SentClientes.Clientes
     Dim dtZona As DataTable

@@ -5,7 +5,7 @@ Namespace stock
 ''' may be left empty. Lookups open on '*'. Window state and gradient colours are kept in
 ''' ElriVo.xml.
 ''' </summary>
-Public Class RangoRemisionAnulado
+Partial Public Class RangoRemisionAnulado
     Inherits System.Windows.Forms.Form
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

@@ -8,7 +8,7 @@ Imports System.Reflection
 Imports System.IO
 
 Namespace Stock
-Public Class RangoRemisonesAnuladas
+Partial Public Class RangoRemisonesAnuladas
     Inherits System.Windows.Forms.Form
     ''' <summary>
     ''' Report query helper; its InfRemisionesAnuladas call builds the data set for the report from

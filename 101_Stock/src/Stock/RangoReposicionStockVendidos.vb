@@ -1,7 +1,7 @@
 Imports WinPopup
 
 Namespace Stock
-Public Class RangoReposicionStockVendidos
+Partial Public Class RangoReposicionStockVendidos
     Dim ds1, ds2 As DataSet
     Dim newRow1 As DataRow
     Dim i As Integer

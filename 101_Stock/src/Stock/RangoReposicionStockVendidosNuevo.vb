@@ -8,7 +8,7 @@ Namespace Stock
 ''' side may be left empty. ArmarCondicion turns the pairs into SQL in condicion, and
 ''' informe.infReposicionStockVendidosNuevo receives that text with the description labels.
 ''' </summary>
-Public Class RangoReposicionStockVendidosNuevo
+Partial Public Class RangoReposicionStockVendidosNuevo
     Private ds1, ds2 As DataSet
     Private newRow1 As DataRow
     Private i As Integer

@@ -8,7 +8,7 @@ Namespace Stock
 ''' fragment in condiciones. That fragment is passed to informe.infResumenComprasProvLab together
 ''' with the codes and descriptions shown on screen.
 ''' </summary>
-Public Class RangoResumenCompraProvLab
+Partial Public Class RangoResumenCompraProvLab
     Inherits System.Windows.Forms.Form
     ''' <summary>
     ''' Colour names as of the last ColorChanged. Closing writes these, not the pickers' current

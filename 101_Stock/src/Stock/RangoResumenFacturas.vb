@@ -4,7 +4,7 @@ Namespace stock
 ''' Filter form for the invoice summary by salesperson. Option Compare Text applies to the whole
 ''' file, so =, &lt; and &gt; between strings ignore case and compare as text, never as numbers.
 ''' </summary>
-Public Class RangoResumenFacturas
+Partial Public Class RangoResumenFacturas
     Inherits System.Windows.Forms.Form
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

@@ -4,7 +4,7 @@ Imports System.Xml
 Imports System.IO
 Imports System.ComponentModel
 Namespace Stock
-Public Class RangoResumenIVA
+Partial Public Class RangoResumenIVA
     Inherits System.Windows.Forms.Form
 
     Dim SentInformes As New SentInformes.Informes

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class RangoResumenIVAVentaNvo
+Partial Public Class RangoResumenIVAVentaNvo
     Inherits System.Windows.Forms.Form
     ''' <summary>
     ''' Colour names written back to the configuration file on close; they are assigned only in

@@ -6,7 +6,7 @@ Namespace Stock
 ''' supplier and laboratory sales summary. It also keeps its window state and gradient colours in
 ''' ElriVo.xml.
 ''' </summary>
-Public Class RangoResumenVentaProvLab
+Partial Public Class RangoResumenVentaProvLab
     ''' <summary>
     ''' These hold the colour names written back to ElriVo.xml on closing. They are assigned only
     ''' in ColorChanged.

@@ -2,7 +2,7 @@ Imports System.Xml
 Imports System.ComponentModel
 Imports System.IO
 Namespace Stock
-Public Class RangoResumenVentasGeneral
+Partial Public Class RangoResumenVentasGeneral
     ''' <summary>
     ''' Filled by ArmarCondicion on each Mostrar click and passed to the query. condiciones2 carries
     ''' the same bounds for the second set of table aliases.

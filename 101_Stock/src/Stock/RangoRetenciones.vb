@@ -5,7 +5,7 @@ Imports System.Reflection
 #End Region
 
 Namespace Stock
-Public Class RangoRetenciones
+Partial Public Class RangoRetenciones
     Inherits System.Windows.Forms.Form
 
 #Region " Código generado por el Diseñador de Windows Forms "

@@ -8,7 +8,7 @@ Imports System.Reflection
 Imports System.Data.SqlClient
 Imports System.ComponentModel
 Namespace Stock
-Public Class RangoVentasIVA
+Partial Public Class RangoVentasIVA
     Inherits System.Windows.Forms.Form
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion

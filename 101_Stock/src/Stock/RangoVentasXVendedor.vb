@@ -4,7 +4,7 @@ Imports System.Xml
 Imports System.Reflection
 Imports System.Reflection.Assembly
 Namespace Stock
-Public Class RangoVentasXVendedor
+Partial Public Class RangoVentasXVendedor
     Inherits System.Windows.Forms.Form
     Private i As Integer
     ''' <summary>

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class ReImpresionComprobantes
+Partial Public Class ReImpresionComprobantes
 
     Private sentFuncion As New Funcion.Funcion
 

@@ -3,7 +3,7 @@ Imports Funcion.Funcion
 Imports SentCompras.Facturas
 Imports System.Data.SqlClient
 Namespace Stock
-Public Class ReimpresionMasiva
+Partial Public Class ReimpresionMasiva
 
     Sub New()
         MyBase.New()

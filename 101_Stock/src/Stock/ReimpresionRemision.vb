@@ -7,7 +7,7 @@ Imports System.Reflection
 Imports System.Xml
 
 Namespace stock
-Public Class ReimpresionRemision
+Partial Public Class ReimpresionRemision
     Dim sentFuncion As New Funcion.Funcion
     Dim sentEntregaMercaderia As New sentEntregaMercaderia.EntregaMercaderia
     Dim sentdetpc As New sentDetallePC.detpc

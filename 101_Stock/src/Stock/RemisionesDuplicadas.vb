@@ -13,7 +13,7 @@ Namespace stock
 ''' boxes with a description label beside it. "*" opens a lookup, and Enter and the arrow keys move
 ''' between fields. Mostrar validates the fields, builds the filter and opens the report.
 ''' </summary>
-Public Class RemisionesDuplicadas
+Partial Public Class RemisionesDuplicadas
 
     Private SentInformes As New SentInformes.Informes
     Private sentFuncion As New Funcion.Funcion

@@ -2,7 +2,7 @@ Namespace Stock
 ''' <summary>
 ''' Builds a PDF of one day's movements of the chosen type and saves it to a file the user picks.
 ''' </summary>
-Public Class Reporte_Correo
+Partial Public Class Reporte_Correo
 
     Private Sub Label2_Click(sender As Object, e As EventArgs) Handles Label2.Click
 

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class ResumenMovimientos
+Partial Public Class ResumenMovimientos
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

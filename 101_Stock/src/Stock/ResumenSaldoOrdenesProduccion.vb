@@ -3,7 +3,7 @@ Imports System.Xml
 Imports System.ComponentModel
 Imports System.Reflection
 Namespace stock
-Public Class ResumenSaldoOrdenesProduccion
+Partial Public Class ResumenSaldoOrdenesProduccion
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     Dim condiciones As String = ""

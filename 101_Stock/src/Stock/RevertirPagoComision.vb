@@ -8,7 +8,7 @@ Imports System.Xml
 Imports System.IO
 
 Namespace stock
-Public Class RevertirPagoComision
+Partial Public Class RevertirPagoComision
     Inherits System.Windows.Forms.Form
 
     Dim SentInformes As New SentInformes.Informes

@@ -8,7 +8,7 @@ Imports System.Windows.Forms
 
 
 Namespace Stock
-Public Class RevertirProduccion
+Partial Public Class RevertirProduccion
     Inherits System.Windows.Forms.Form
 
     Dim sentProduccion As New SentProduccion.Produccion

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Xml
 Imports System.IO
 Namespace Stock
-Public Class RevertirProduccionReceta
+Partial Public Class RevertirProduccionReceta
 
     Dim sentProduccion As New SentProduccion.Produccion
     Dim color1 As String

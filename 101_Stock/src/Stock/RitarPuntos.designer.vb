@@ -1,7 +1,10 @@
 Imports System.Data.sqlclient
 Namespace Stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class RitarPuntos
 	Inherits System.Windows.Forms.Form
+	Private components As System.ComponentModel.IContainer
+
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
 		Me.components = New System.ComponentModel.Container
 		Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(RitarPuntos))
@@ -737,5 +740,24 @@ Partial Public Class RitarPuntos
 		Me.ResumeLayout(False)
 
 	End Sub
+	Friend WithEvents BottomRightColor As LaMarvin.Windows.Forms.ColorPicker
+	Friend WithEvents cmdAnterior As System.Windows.Forms.Button
+	Friend WithEvents cmdBuscar As System.Windows.Forms.Button
+	Friend WithEvents cmdCancelar As System.Windows.Forms.Button
+	Friend WithEvents cmdEliminar As System.Windows.Forms.Button
+	Friend WithEvents cmdModificar As System.Windows.Forms.Button
+	Friend WithEvents cmdPrimero As System.Windows.Forms.Button
+	Friend WithEvents cmdSiguiente As System.Windows.Forms.Button
+	Friend WithEvents cmdUltimo As System.Windows.Forms.Button
+	Friend WithEvents Label10 As System.Windows.Forms.Label
+	Friend WithEvents Label11 As System.Windows.Forms.Label
+	Friend WithEvents Label13 As System.Windows.Forms.Label
+	Friend WithEvents Label18 As System.Windows.Forms.Label
+	Friend WithEvents Label28 As System.Windows.Forms.Label
+	Friend WithEvents Label4 As System.Windows.Forms.Label
+	Friend WithEvents Label8 As System.Windows.Forms.Label
+	Friend WithEvents Panel2 As System.Windows.Forms.Panel
+	Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+	Friend WithEvents TopLeftColor As LaMarvin.Windows.Forms.ColorPicker
 End Class
 End Namespace

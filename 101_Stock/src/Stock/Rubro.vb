@@ -1,5 +1,5 @@
 Namespace stock
-Public Class Rubro
+Partial Public Class Rubro
     Dim sentrubro As New SentRubro.Rubro
     Dim sentFuncion As New Funcion.Funcion
     Dim ann As New Funcion.Sistema

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class RutaVE
+Partial Public Class RutaVE
     Private SentClientes As SentClientes.Clientes = New SentClientes.Clientes
     Private CargarVendedor As Boolean = True
     Dim color1, color2 As String

@@ -4,7 +4,7 @@ Namespace Stock
 ''' Form for a SENACSA transport permit: header fields plus product and container lines merged from
 ''' transfer vouchers, printed ten lines per page.
 ''' </summary>
-Public Class SENACSA
+Partial Public Class SENACSA
     Inherits System.Windows.Forms.Form
     Dim SentTransferencias As New SentTransferencias.Transferencias
     Dim CargarDatos As Boolean = True

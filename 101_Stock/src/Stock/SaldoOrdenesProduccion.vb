@@ -6,7 +6,7 @@ Imports System.IO
 Imports System.Xml
 
 Namespace stock
-Public Class SaldoOrdenesProduccion
+Partial Public Class SaldoOrdenesProduccion
     Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     Dim condiciones As String = ""

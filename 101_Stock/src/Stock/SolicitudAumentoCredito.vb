@@ -8,7 +8,7 @@ Imports MetroFramework.Forms
 Imports MetroFramework.Components
 Imports MetroFramework
 Namespace Stock
-Public Class SolicitudAumentoCredito
+Partial Public Class SolicitudAumentoCredito
     Dim sentSolicitudAumentoCredito As New SentSolicitudCredito.sentSolicitudAumentoCredito()
     Dim CargarDatos As Boolean = True
     Dim dtCodigo As DataTable

@@ -7,7 +7,7 @@ Imports System.Reflection
 Imports System.ComponentModel
 
 Namespace Stock
-Public Class StockCierre
+Partial Public Class StockCierre
     Inherits System.Windows.Forms.Form
     Private sentInventario As QuaneRio.Inventario
     Private sentCierreStock As SentCierreStock.CierreStock

@@ -8,7 +8,7 @@ Imports System.Xml
 
 
 Namespace Stock
-Public Class StockCierreReversion
+Partial Public Class StockCierreReversion
     Inherits System.Windows.Forms.Form
     Private sentInventario As New Inventario
     Private objCierreStock As New CierreStock

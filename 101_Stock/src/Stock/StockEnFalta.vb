@@ -3,7 +3,7 @@ Imports BD.ABD
 Imports Funcion
 
 Namespace Stock
-Public Class StockEnFalta
+Partial Public Class StockEnFalta
     Inherits MetroFramework.Forms.MetroForm
     Dim ser As New BD.ABD
     Private serM As BD.ABD

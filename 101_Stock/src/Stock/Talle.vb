@@ -1,5 +1,5 @@
 Namespace stock
-Public Class Talle
+Partial Public Class Talle
     Inherits System.Windows.Forms.Form
     Dim sentTalle As New sentTalle.frmTalle
     Dim sentFuncion As New Funcion.Funcion

@@ -8,7 +8,7 @@ Imports Funcion
 Imports Stock.Principal
 
 Namespace Stock
-Public Class TarifadeHabitaciones
+Partial Public Class TarifadeHabitaciones
     Private SentTarifaHabitacion As SentTarifaHabitacion.TarifaHabitacion = New SentTarifaHabitacion.TarifaHabitacion
     Private SentTarifaHabitacionDetalle As SentTarifaHabitacionDetalle.SentTarifaHabitacionDetalle = New SentTarifaHabitacionDetalle.SentTarifaHabitacionDetalle
 

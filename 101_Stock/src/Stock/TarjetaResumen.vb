@@ -9,7 +9,7 @@ Imports System.ComponentModel
 Imports BD
 
 Namespace stock
-Public Class TarjetaResumen
+Partial Public Class TarjetaResumen
     Dim SentInformes As New SentInformes.Informes()
     Dim sentFuncion As New Funcion.Funcion
 

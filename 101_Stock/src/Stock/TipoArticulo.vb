@@ -15,7 +15,7 @@ Namespace stock
 ''' Maintenance form for type records. The mode is kept in two places: `estado` and the caption of
 ''' cmdGrabar. Grabar chooses between insert and update by reading both.
 ''' </summary>
-Public Class TipoArticulo
+Partial Public Class TipoArticulo
     Inherits System.Windows.Forms.Form
 
     Dim max As New Funcion.Funcion

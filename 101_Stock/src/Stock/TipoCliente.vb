@@ -1,5 +1,5 @@
 Namespace stock
-Public Class TipoCliente
+Partial Public Class TipoCliente
     Dim max As New Funcion.Funcion
     Dim fecha As New Funcion.Funcion
     Dim sentFuncion As New Funcion.Funcion

@@ -7,7 +7,7 @@ Imports System.Reflection.Assembly
 
 
 Namespace Stock
-Public Class TipoHabitacion
+Partial Public Class TipoHabitacion
     Inherits System.Windows.Forms.Form
 
 

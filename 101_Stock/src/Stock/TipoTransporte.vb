@@ -14,7 +14,7 @@ Namespace Stock
 ''' the mode flag: "&amp;Grabar" means insert and "&amp;Grabar Mod." means update, so any caption
 ''' change must keep these exact strings.
 ''' </summary>
-Public Class TipoTransporte
+Partial Public Class TipoTransporte
 
     Dim max As New Funcion.Funcion
     Dim fecha As New Funcion.Funcion

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports SentTipoVehiculo
 Imports System.Xml
 Namespace Stock
-Public Class TipoVehiculo
+Partial Public Class TipoVehiculo
     Dim SentTipoVehiculo As New SentTipoVehiculo.TipoVehiculo
     Dim CargarDatos As Boolean = True
     Dim dtCodigo As DataTable

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class TomaInventario
+Partial Public Class TomaInventario
     Dim i As Integer
     Dim condicion As String
     Dim orden As String

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class TotalVentaComprobantes
+Partial Public Class TotalVentaComprobantes
     Inherits System.Windows.Forms.Form
     Dim condiciones As String = ""
     Dim canDecimales As Integer '-- Para saber si la cantidad de decimales en llamado desde moneda (0 o MAX)

@@ -1,7 +1,7 @@
 Imports CrystalDecisions.Shared
 Imports CrystalDecisions.CrystalReports.Engine
 Namespace Stock
-Public Class TotalVentaValorizado
+Partial Public Class TotalVentaValorizado
     Dim condiciones As String = ""
     Dim canDecimales As Integer
     Dim Color1 As String

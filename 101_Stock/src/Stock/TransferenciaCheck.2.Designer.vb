@@ -2,6 +2,8 @@ Namespace stock
 Partial Public Class TransferenciaCheck
     Inherits System.Windows.Forms.Form
 
+    Private components As System.ComponentModel.IContainer
+
     'IMPORTANTE: el Diseñador de Windows Forms requiere el siguiente procedimiento
     'Puede modificarse utilizando el Diseñador de Windows Forms. 
     'No lo modifique con el editor de código.

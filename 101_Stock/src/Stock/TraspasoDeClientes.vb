@@ -1,6 +1,6 @@
 Imports SentClientes
 Namespace Stock
-Public Class TraspasoDeClientes
+Partial Public Class TraspasoDeClientes
     Private sentCliente As New Clientes
 
     Private Sub TraspasoDeClientes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -7,7 +7,7 @@ Imports CrystalDecisions.Shared
 Imports SentUbicacionProducto
 
 Namespace stock
-Public Class UbicacionProducto
+Partial Public Class UbicacionProducto
     Inherits System.Windows.Forms.Form
 
     Private sentfuncion As New Funcion.Funcion

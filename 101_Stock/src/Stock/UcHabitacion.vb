@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class UcHabitacion
+Partial Public Class UcHabitacion
     ''' <summary>
     ''' This is overwritten from the detail's TiempoGracia whenever Detalle is set.
     ''' </summary>

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Xml
 
 Namespace stock
-Public Class UnidadMedida
+Partial Public Class UnidadMedida
     Inherits System.Windows.Forms.Form
 
     Private objUnidadMedida As New SentUnidadMedida.UnidadMedida

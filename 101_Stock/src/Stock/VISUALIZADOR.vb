@@ -1,7 +1,7 @@
 Imports System.IO
 
 Namespace Stock
-Public Class VISUALIZADOR
+Partial Public Class VISUALIZADOR
     Private Sub btncodlogo_Click(sender As Object, e As EventArgs) Handles btncodlogo.Click
         Try
             Dim codLogo As Long

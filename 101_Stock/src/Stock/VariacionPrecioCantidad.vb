@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Imports System.Reflection
 Imports System.Math
 Namespace Stock
-Public Class VariacionPrecioCantidad
+Partial Public Class VariacionPrecioCantidad
     Inherits System.Windows.Forms.Form
     Dim MantenimientoPrecio As New sentMantenimientoPrecio.PrecioCantidad
     Private CargarDatos As Boolean = True

@@ -8,7 +8,7 @@ Namespace Stock
 ''' insert (and also browse, since it only changes for a modify), "&amp;Grabar Mod." means update of
 ''' the shown record.
 ''' </summary>
-Public Class Vehiculos
+Partial Public Class Vehiculos
     Inherits System.Windows.Forms.Form
     ''' <summary>
     ''' Per-form data layer for vehicles; its calls load the code list, the one-record detail, and

@@ -13,7 +13,7 @@ Namespace stock
 ''' of the current vehicle. Hidden text boxes and Tag values carry the internal codes that are
 ''' saved.
 ''' </summary>
-Public Class VehiculosCOPIA
+Partial Public Class VehiculosCOPIA
     Inherits System.Windows.Forms.Form
 
     '******************************************************

@@ -11,7 +11,7 @@ Namespace stock
 ''' (RadioButton1, "Mayorista") and 2 is retail (RadioButton2, "Detalle"); the click handlers set
 ''' these values.
 ''' </summary>
-Public Class VendedorComision
+Partial Public Class VendedorComision
     Inherits System.Windows.Forms.Form
 
     Dim sentFuncion As New Funcion.Funcion

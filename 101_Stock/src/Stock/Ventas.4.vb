@@ -179,30 +179,6 @@ Public Sub SugerirPrecio2(ByVal codigo As Long, ByVal CODIGO_LISTA As Long, ByVa
         TxtMoneda4.TextoSQL(TxtMoneda4.Text)
 
     End Sub
-Private Sub saldoclienteSoloFacturayPagare()
-
-        totalsaldo = 0
-
-        dr = SentSaldoCliente.SaldoFactura(TextBox2.Tag, EmpCodigo)
-        Do While dr.Read
-            ' Each balance is converted by its own rate. For example, 100 * 7000 = 700000.
-            totalsaldo = totalsaldo + dr("saldo") * dr("cotizacion1")
-        Loop
-        dr.Close()
-
-        dr = SentSaldoCliente.SaldoPagare(TextBox2.Tag, EmpCodigo)
-        Do While dr.Read
-            totalsaldo = totalsaldo + dr("saldo") * dr("cotizacion1")
-        Loop
-        dr.Close()
-
-        ' Unlike saldocliente, this shows the total owed, not the remaining credit. Bindings are
-        ' cleared so a bound source does not overwrite the value set here.
-        TxtMoneda25.DataBindings.Clear()
-        TxtMoneda25.Text = totalsaldo
-        TxtMoneda25.TextoSQL(TxtMoneda25.Text)
-
-    End Sub
 Private Sub saldocliente()
         Dim vencimientofactura As String
         Dim vencimientopagare As String

@@ -540,10 +540,6 @@ Partial Public Class Ventas
 
     End Sub
 
-    Private Sub dgDetalle_Navigate(ByVal sender As System.Object, ByVal ne As System.Windows.Forms.NavigateEventArgs)
-
-    End Sub
-
     Private Sub Label30_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
     End Sub

@@ -8,7 +8,7 @@ Namespace Stock
 ''' <summary>
 ''' Dialog that picks the invoice customer by tax number and returns OK or Cancel to the caller.
 ''' </summary>
-Public Class FacturaCliente
+Partial Public Class FacturaCliente
 
     Public Sub New()
         MyBase.New()

@@ -4,7 +4,7 @@ Imports System.Xml
 Imports System.Reflection
 
 Namespace stock
-Public Class VentasConfig
+Partial Public Class VentasConfig
     Inherits System.Windows.Forms.Form
 
     Dim objVentasConfig As New SentVentasConfig.frmVentasConfig

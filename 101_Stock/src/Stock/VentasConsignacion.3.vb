@@ -2,8 +2,6 @@ Imports System.Data.SqlClient
 Namespace stock
 Partial Public Class VentasConsignacion
     Inherits System.Windows.Forms.Form
-    Private detVentas As DataTable
-    Private detcobranza As DataTable
 
     Private Sub Nuevo()
         TextBox17.Text = "8"

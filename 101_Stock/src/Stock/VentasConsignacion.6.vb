@@ -3,8 +3,6 @@ Partial Public Class VentasConsignacion
     Inherits System.Windows.Forms.Form
 
 #Region "Constructores"
-    Private detVentas As DataTable
-    Private detcobranza As DataTable
 #End Region
 
     Private Sub MakeTotales()

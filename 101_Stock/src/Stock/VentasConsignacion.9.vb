@@ -6,7 +6,6 @@ Namespace stock
 Partial Public Class VentasConsignacion
     Inherits System.Windows.Forms.Form
 
-    Private detVentas As DataTable
 
     ''' <summary>
     ''' Rebuilds detVentas2 from scratch with one row per distinct code that Extrae returns for

@@ -6,11 +6,6 @@ Partial Public Class VentasConsignacion
 
 #Region "Variables de instancia"
 
-    ''' <summary>
-    ''' In a VB declaration list the trailing As applies to every name, so detVentas and detcobranza
-    ''' are both DataTable. Both start as Nothing until they are assigned.
-    ''' </summary>
-    Private detVentas, detcobranza As DataTable
 
     Private CargarFormaPago As Integer
     ''' <summary>

@@ -1,4 +1,5 @@
 Namespace Stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class VentasFarmaciaManuales
     Inherits System.Windows.Forms.Form
 

@@ -57,7 +57,6 @@ Partial Public Class VentasFarmaciaManuales
     Inherits System.Windows.Forms.Form
 
     'Clase
-    Private comision As Decimal
 
     ''' <summary>
     ''' Checks run in this order and stop at the first failure. A Tag of 0 means no valid code was

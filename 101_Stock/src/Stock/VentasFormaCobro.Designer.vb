@@ -3,8 +3,11 @@ Imports LaMarvin.Windows.Forms
 Imports WinPopup
 Imports TxtMoneda
 Namespace Stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class VentasFormaCobro
     Inherits System.Windows.Forms.Form
+
+Private components As System.ComponentModel.IContainer
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -937,5 +940,35 @@ Partial Class VentasFormaCobro
         Me.ResumeLayout(False)
 
     End Sub
+    Friend WithEvents BottomRightColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents dgCheque As System.Windows.Forms.DataGrid
+    Friend WithEvents dgTarjeta As System.Windows.Forms.DataGrid
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents Label66 As System.Windows.Forms.Label
+    Friend WithEvents Label69 As System.Windows.Forms.Label
+    Friend WithEvents Label70 As System.Windows.Forms.Label
+    Friend WithEvents Label71 As System.Windows.Forms.Label
+    Friend WithEvents Label76 As System.Windows.Forms.Label
+    Friend WithEvents Label77 As System.Windows.Forms.Label
+    Friend WithEvents Label78 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents tabIndex3 As System.Windows.Forms.TextBox
+    Friend WithEvents tabIndex4 As System.Windows.Forms.TextBox
+    Friend WithEvents tabIndex5 As System.Windows.Forms.TextBox
+    Friend WithEvents tabIndex6 As System.Windows.Forms.TextBox
+    Friend WithEvents Tool1 As System.Windows.Forms.ToolTip
+    Friend WithEvents TopLeftColor As LaMarvin.Windows.Forms.ColorPicker
+    Friend WithEvents TxtMoneda35 As TxtMoneda.TxtMoneda
 End Class
 End Namespace

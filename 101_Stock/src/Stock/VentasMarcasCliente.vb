@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Xml
 
 Namespace Stock
-Public Class VentasMarcasCliente
+Partial Public Class VentasMarcasCliente
     Dim condiciones As String = ""
     Dim canDecimales As Integer
     Dim Color1 As String

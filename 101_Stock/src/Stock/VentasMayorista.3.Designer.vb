@@ -1,4 +1,5 @@
 Namespace stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class VentasMayorista
     Inherits System.Windows.Forms.Form
 

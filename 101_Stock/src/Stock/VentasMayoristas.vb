@@ -109,8 +109,6 @@ Partial Public Class VentasMayoristas
     ''' change it.
     ''' </summary>
     Public RetornarPrioridad As Integer
-    Dim Sucursal As String
-    Dim Ip As String
     Dim codTransferencia As Long
     Dim productoDescuento As Boolean
     ''' <summary>

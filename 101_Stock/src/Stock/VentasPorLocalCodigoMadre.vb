@@ -8,7 +8,7 @@ Namespace stock
 ''' description labels. '*' in a box opens a lookup, Enter and the arrow keys move between boxes,
 ''' and Escape closes the form.
 ''' </summary>
-Public Class VentasPorLocalCodigoMadre
+Partial Public Class VentasPorLocalCodigoMadre
     Dim SentInformes As New Global.SentInformes.Informes
     Dim sentFuncion As New Funcion.Funcion
     Dim condiciones As String = ""

@@ -8,7 +8,7 @@ Imports SentFacturaAPagar
 
 
 Namespace Stock
-Public Class VentasTipoIngreso
+Partial Public Class VentasTipoIngreso
     Inherits System.Windows.Forms.Form
     Private sentFacturaPagar As New FacturaAPagar
     Public modificar As Integer

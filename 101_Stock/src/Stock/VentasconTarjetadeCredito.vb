@@ -2,7 +2,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.ReportSource
 Imports Funcion
 Namespace Stock
-Public Class VentasconTarjetadeCredito
+Partial Public Class VentasconTarjetadeCredito
     Dim Color1 As String
     Dim Color2 As String
     Dim condiciones As String = ""

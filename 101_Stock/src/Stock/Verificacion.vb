@@ -5,7 +5,7 @@ Namespace Stock
 ''' Checks recorded stock against stock movements for one branch and, optionally, one product. It
 ''' lists the differences for confirmation, then runs the adjustment.
 ''' </summary>
-Public Class Verificacion
+Partial Public Class Verificacion
     Inherits System.Windows.Forms.Form
     Dim sentFuncion As New Funcion.Funcion
     Dim sentVerificacion As New SentVerificacion.Verificacion

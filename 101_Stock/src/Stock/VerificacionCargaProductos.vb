@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 Namespace stock
-	Public Class VerificacionCargaProductos
+	Partial Public Class VerificacionCargaProductos
 		Inherits System.Windows.Forms.Form
 		
 		'objeto de la clase que imprimem los informes

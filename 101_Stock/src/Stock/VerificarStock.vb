@@ -3,7 +3,7 @@ Namespace Stock
 ''' Callers set codproductoVentas before showing; after a confirmed close, codsucursalVentas and
 ''' cantStockActualDep hold the chosen branch, otherwise they keep prior values.
 ''' </summary>
-Public Class VerificarStock
+Partial Public Class VerificarStock
 
     Public codproductoVentas As Long = 0
     Public codsucursalVentas As Long = 0

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class controlcomisiones
+Partial Public Class controlcomisiones
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class frmCambiarCodigoCliente
+Partial Public Class frmCambiarCodigoCliente
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnCambiarCodigo.Click
         Grabar()

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class frmCambioZona
+Partial Public Class frmCambioZona
 
     Private Sub btnCambiar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCambiar.Click
         If Validaciones() = True Then Cambiar()

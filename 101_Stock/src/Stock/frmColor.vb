@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports System.ComponentModel
 
 Namespace stock
-Public Class frmColor
+Partial Public Class frmColor
     Dim sentColor As New sentColor.frmColor
     Dim sentFuncion As New Funcion.Funcion
     Dim ann As New Funcion.Sistema

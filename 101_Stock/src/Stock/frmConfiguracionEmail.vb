@@ -7,7 +7,7 @@ Namespace Stock
 ''' Form for the outgoing mail settings, kept as a single stored record that is loaded on open and
 ''' updated or created on save.
 ''' </summary>
-Public Class frmConfiguracionEmail
+Partial Public Class frmConfiguracionEmail
 
 
 #Region "Variables Globales"

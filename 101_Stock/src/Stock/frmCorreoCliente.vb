@@ -1,6 +1,6 @@
 Imports Emailer
 Namespace Stock
-Public Class frmCorreoCliente
+Partial Public Class frmCorreoCliente
 
     Private validador As New ValidadorDeCorreo
     Public Property WinPopUp1 As WinPopup.WinPopup

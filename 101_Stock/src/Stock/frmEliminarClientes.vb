@@ -1,7 +1,7 @@
 Imports SentClientes
 
 Namespace Stock
-Public Class frmEliminarClientes
+Partial Public Class frmEliminarClientes
     Dim Condicion As String
     Private Sub frmEliminarClientes_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call AsignarEventos(Me)

@@ -1,7 +1,7 @@
 Imports System.IO
 
 Namespace Stock
-Public Class frmEntrega
+Partial Public Class frmEntrega
 
 #Region "Declaraciones"
     Sub New()

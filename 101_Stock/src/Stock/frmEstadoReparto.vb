@@ -4,7 +4,7 @@ Imports System.Xml
 Imports System.Reflection
 Imports System.Drawing.Drawing2D
 Namespace Stock
-Public Class frmEstadoReparto
+Partial Public Class frmEstadoReparto
     Dim sentEstadoReparto As New SentEstadoReparto.EstadoReparto
     Dim sentFuncion As New Funcion.Funcion
     Dim ann As New Funcion.Sistema

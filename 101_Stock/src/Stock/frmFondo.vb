@@ -2,7 +2,7 @@ Namespace stock
 ''' <summary>
 ''' All content lives in the designer part: one borderless form showing a picture.
 ''' </summary>
-Public Class frmFondo
+Partial Public Class frmFondo
 
 End Class
 End Namespace

@@ -3,7 +3,7 @@ Imports BD
 Imports System.IO
 
 Namespace Stock
-Public Class frmMensajeImprimeDesc
+Partial Public Class frmMensajeImprimeDesc
     Dim ann As New Funcion.Sistema
     Dim CargarDatos As Boolean = True
     Dim ds As New DataSet

@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports System.IO
 Imports System.Xml
 Namespace Stock
-Public Class frmPedidoNoCubierto
+Partial Public Class frmPedidoNoCubierto
     Inherits System.Windows.Forms.Form
     ''' <summary>
     ''' Colour names written back on closing; they are assigned only when either picker raises

@@ -3,7 +3,7 @@ Namespace Stock
 ''' Report of mobile-app orders for a chosen salesperson, client and date-time range. Every filter
 ''' change re-runs the count, notification and total queries at once.
 ''' </summary>
-Public Class frmPedidosPorDistancia
+Partial Public Class frmPedidosPorDistancia
 
     ''' <summary>
     ''' Bounds of the range as text, pasted verbatim into CAST('...' AS DATETIME). Each must be

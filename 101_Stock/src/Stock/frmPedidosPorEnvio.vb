@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class frmPedidosPorEnvio
+Partial Public Class frmPedidosPorEnvio
     Private _desde As String = ""
     Private _hasta As String = ""
 

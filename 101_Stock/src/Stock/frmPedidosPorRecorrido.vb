@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class frmPedidosPorRecorrido
+Partial Public Class frmPedidosPorRecorrido
 
     Dim _desde As String = ""
     Dim _hasta As String = ""

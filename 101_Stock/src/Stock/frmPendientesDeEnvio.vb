@@ -1,7 +1,7 @@
 Imports SentPendientesDeEnvio
 
 Namespace Stock
-Public Class frmPendientesDeEnvio
+Partial Public Class frmPendientesDeEnvio
 
     Dim SentPendientesDeEnvio As New PendientesEnvios
     Dim dtResultado

@@ -3,7 +3,7 @@ Namespace Stock
 ''' Loads this company's documents still pending shipment when the form opens and shows them in a
 ''' read-only grid.
 ''' </summary>
-Public Class frmPendientesDeEnvios
+Partial Public Class frmPendientesDeEnvios
     Dim SentPendientesDeEnvio As New SentPendientesEnvios.PendientesEnvios
     Dim dtResultado
     Private dtPendientes As New DataTable

@@ -7,7 +7,7 @@ Namespace Stock
 ''' visible type and number, and their Tag properties hold the matching codes, with 0 meaning none
 ''' chosen.
 ''' </summary>
-Public Class frmPresupuestoVenta
+Partial Public Class frmPresupuestoVenta
     Inherits System.Windows.Forms.Form
 
     Dim sentFuncion As New Funcion.Funcion

@@ -10,7 +10,7 @@ Namespace Stock
 ''' are in dtItems. The key of each chosen record is kept in the Tag of its text box, and 0 means
 ''' nothing is chosen.
 ''' </summary>
-Public Class frmTransferenciaEntrega
+Partial Public Class frmTransferenciaEntrega
     Dim _codigoBarra As String = ""
 
     Public dtItems As DataTable

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class frmVentasPorEnvio
+Partial Public Class frmVentasPorEnvio
 
     Public Sub New()
         InitializeComponent()

@@ -8,7 +8,7 @@ Namespace Stock
 ''' This form picks an Excel workbook, lists its sheets, and imports the chosen sheet's rows as
 ''' inventory for the branch named after that sheet.
 ''' </summary>
-Public Class inventariomigr
+Partial Public Class inventariomigr
     Inherits System.Windows.Forms.Form
 
     Private SentOrdenTrabajo As New SentOTFennobex.Orden

@@ -7,7 +7,7 @@ Namespace Stock
 ''' branch description (SUCURSAL.DESSUCURSAL), because that name is the only way the branch is
 ''' found.
 ''' </summary>
-Public Class productosplanilla
+Partial Public Class productosplanilla
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

@@ -1,5 +1,5 @@
 Namespace Stock
-Public Class productosprecio
+Partial Public Class productosprecio
     Inherits System.Windows.Forms.Form
     Private SentOrdenTrabajo As New SentOTFennobex.Orden()
     Private Clientes As New SentClientes.Clientes()

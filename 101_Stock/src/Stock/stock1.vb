@@ -1,7 +1,7 @@
 Imports System.Drawing.Drawing2D
 Imports System.Data.SqlClient
 Namespace stock
-Public Class stock1
+Partial Public Class stock1
     Private max As New Funcion.Funcion
     Private cnn As New SqlConnection
     Private ds As New DataSet

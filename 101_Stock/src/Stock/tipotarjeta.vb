@@ -3,7 +3,7 @@ Imports System.Xml
 Imports System.Reflection
 
 Namespace stock
-Public Class tipotarjeta
+Partial Public Class tipotarjeta
     Inherits System.Windows.Forms.Form
     ''' <summary>
     ''' objTipoTarjeta does the reads and writes. ds holds the list walked by navigation, and

@@ -4,16 +4,7 @@ Namespace Stock
 Partial Public Class Ventas
     Inherits System.Windows.Forms.Form
 #Region "Declaracion de Variables"
-    ''' <summary>
-    ''' Like every helper object field in this block, this starts as Nothing. A call through it
-    ''' before it is assigned throws NullReferenceException.
-    ''' </summary>
-    Private sentFuncion As Funcion.Funcion
-    Private sentfuncion2 As Funcion.Cadenas
-    Private sentVentas As SentVentas.Ventas
-    Private sentIva As SentIva.IVA
     Private sentautorizacion As SentAutorizacion.Autorizacion
-    Private sentdetpc As SentRangoComprobanteDetalle.SentRangoComprobanteDetalle
     Private sentPromocion As SentPromocion.Sentpromocion
     ''' <summary>
     ''' These tables start as Nothing, so they must be created or loaded before their Rows or
@@ -29,22 +20,9 @@ Partial Public Class Ventas
     ''' </summary>
     Dim vuelto As String
     ''' <summary>
-    ''' Declared with no As clause, so its type is Object and every member access on it is
-    ''' late-bound. This compiles only while Option Strict is Off, and a misspelled member name
-    ''' fails at run time rather than at build time.
-    ''' </summary>
-    Private myDataSet
-    ''' <summary>
-    ''' Like myDataSet, this is typed Object and resolved at run time.
-    ''' </summary>
-    Private myDataSet2
-    ''' <summary>
     ''' Like myDataSet, this is typed Object and resolved at run time.
     ''' </summary>
     Private myDataSet3
-    Dim detVentas As DataTable
-    Dim detCobranza As DataTable
-    Dim detPrecio As DataTable
     Dim detRemision As DataTable
     Dim CargarFormaPago As Integer
     ''' <summary>
@@ -58,7 +36,6 @@ Partial Public Class Ventas
     Dim Linea_2 As Integer
     Dim EstadoDetalle As Integer
     Dim EstadoDetalle2 As Integer
-    Dim CargarDatos As Boolean
     Dim Timbrado As String
     Dim fechainciovalidez As String
     Dim serie As String
@@ -84,8 +61,6 @@ Partial Public Class Ventas
     Private listaprecio As Long
     Private ClienteExento As Integer
     Private EstadoCliente As Integer
-    Private dsRecorrer As DataSet
-    Private dsMoverVentas As DataSet
     Private NUMPRECIOLISTA As String
     Private precioventalista As Decimal
     Private precioventalistaActual As Decimal
@@ -114,7 +89,6 @@ Partial Public Class Ventas
     Private frecuencia As Decimal
     Private madre As String
     Private madretabla As String
-    Private detVentas2 As DataTable
     Private ultimafila As Integer
     Private m As Integer
     Private con As Integer
@@ -148,10 +122,6 @@ Partial Public Class Ventas
     ''' </summary>
     Private activotxt As TextBox
     Private porcenComision As Decimal
-    Private TablaIva As DataTable
-    Private dsIva2 As DataSet
-    Private TablaDescuento As DataTable
-    Private dsDescuento As DataSet
     Private ultimaLinea As Integer
     Private ultimocosto As Decimal
     Private sino As String

@@ -7,7 +7,7 @@ Namespace stock
 ''' Compare Text makes string = and &lt;&gt; case-insensitive throughout this file, including the
 ''' XML key matching and the empty-text tests.
 ''' </summary>
-Public Class ventasydevoluciones
+Partial Public Class ventasydevoluciones
     Private SentInformes As New SentInformes.Informes
     Private sentFuncion As New Funcion.Funcion
     Private condicionesSucursal As String = ""

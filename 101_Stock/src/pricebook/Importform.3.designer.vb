@@ -53,5 +53,36 @@ Namespace pricebook
         Friend WithEvents WeightBox As System.Windows.Forms.TextBox
         Friend WithEvents HeightBox As System.Windows.Forms.TextBox
         Friend WithEvents Label58 As System.Windows.Forms.Label
+        Friend WithEvents banklabel As System.Windows.Forms.Label
+        Friend WithEvents DepRemitLabel As System.Windows.Forms.Label
+        Friend WithEvents helpBut As System.Windows.Forms.Button
+        Friend WithEvents Label1 As System.Windows.Forms.Label
+        Friend WithEvents Label10 As System.Windows.Forms.Label
+        Friend WithEvents Label11 As System.Windows.Forms.Label
+        Friend WithEvents Label12 As System.Windows.Forms.Label
+        Friend WithEvents Label13 As System.Windows.Forms.Label
+        Friend WithEvents Label14 As System.Windows.Forms.Label
+        Friend WithEvents Label15 As System.Windows.Forms.Label
+        Friend WithEvents Label16 As System.Windows.Forms.Label
+        Friend WithEvents Label17 As System.Windows.Forms.Label
+        Friend WithEvents Label18 As System.Windows.Forms.Label
+        Friend WithEvents Label19 As System.Windows.Forms.Label
+        Friend WithEvents Label20 As System.Windows.Forms.Label
+        Friend WithEvents Label21 As System.Windows.Forms.Label
+        Friend WithEvents Label22 As System.Windows.Forms.Label
+        Friend WithEvents Label29 As System.Windows.Forms.Label
+        Friend WithEvents Label31 As System.Windows.Forms.Label
+        Friend WithEvents Label4 As System.Windows.Forms.Label
+        Friend WithEvents Label6 As System.Windows.Forms.Label
+        Friend WithEvents Label7 As System.Windows.Forms.Label
+        Friend WithEvents Label8 As System.Windows.Forms.Label
+        Friend WithEvents Label9 As System.Windows.Forms.Label
+        Friend WithEvents okbut As System.Windows.Forms.Button
+        Friend WithEvents texitbut As System.Windows.Forms.Button
+        Friend WithEvents tmaxbut As System.Windows.Forms.Button
+        Friend WithEvents Tminbut As System.Windows.Forms.Button
+        Friend WithEvents topbutpanel As System.Windows.Forms.Panel
+        Friend WithEvents topLabel As System.Windows.Forms.Label
+        Friend WithEvents topPanel As System.Windows.Forms.Panel
     End Class
 End Namespace

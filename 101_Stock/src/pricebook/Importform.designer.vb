@@ -1,4 +1,5 @@
 Namespace pricebook
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Importform
     Inherits System.Windows.Forms.Form
 

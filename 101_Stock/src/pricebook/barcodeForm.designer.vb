@@ -1,4 +1,5 @@
 Namespace pricebook
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class barcodeForm
     Inherits System.Windows.Forms.Form
 
@@ -1460,5 +1461,49 @@ Partial Class barcodeForm
 
     End Sub
 
+    Friend WithEvents addseqBut As System.Windows.Forms.Button
+    Friend WithEvents AddToPrintBut As System.Windows.Forms.Button
+    Friend WithEvents clearBut As System.Windows.Forms.Button
+    Friend WithEvents helpBut As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents loadlastsaveBut As System.Windows.Forms.Button
+    Friend WithEvents newexitbut As System.Windows.Forms.Button
+    Friend WithEvents PagePanel As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents PrintBut As System.Windows.Forms.Button
+    Friend WithEvents SaveBut As System.Windows.Forms.Button
+    Friend WithEvents showboxCk As System.Windows.Forms.CheckBox
+    Friend WithEvents texitbut As System.Windows.Forms.Button
+    Friend WithEvents tmaxbut As System.Windows.Forms.Button
+    Friend WithEvents Tminbut As System.Windows.Forms.Button
+    Friend WithEvents topbutpanel As System.Windows.Forms.Panel
+    Friend WithEvents topPanel As System.Windows.Forms.Panel
 End Class
 End Namespace

@@ -1,5 +1,5 @@
 Namespace pricebook
-Public Class catsuppform
+Partial Public Class catsuppform
     Dim sort As Integer, listrecnum As Integer
     Private Sub partinputform_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Utilfile0.windowsXP0 = "1" Then listcats.GridLines = False Else listcats.GridLines = True

@@ -1,5 +1,5 @@
 Namespace pricebook
-Public Class groupForm
+Partial Public Class groupForm
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Rub = ""
         Me.Hide()

@@ -2,6 +2,536 @@ Namespace pricebook
 Partial Class listForm
     Inherits System.Windows.Forms.Form
 
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.listPanel = New System.Windows.Forms.Panel()
+        Me.Listall = New System.Windows.Forms.ListView()
+        Me.recnumCol = New System.Windows.Forms.ColumnHeader()
+        Me.Partcol = New System.Windows.Forms.ColumnHeader()
+        Me.catlogCol = New System.Windows.Forms.ColumnHeader()
+        Me.groupCol = New System.Windows.Forms.ColumnHeader()
+        Me.namecol = New System.Windows.Forms.ColumnHeader()
+        Me.rolbackCol = New System.Windows.Forms.ColumnHeader()
+        Me.catCol = New System.Windows.Forms.ColumnHeader()
+        Me.StockCol = New System.Windows.Forms.ColumnHeader()
+        Me.priceCol = New System.Windows.Forms.ColumnHeader()
+        Me.SuppCol = New System.Windows.Forms.ColumnHeader()
+        Me.okbut = New System.Windows.Forms.Button()
+        Me.findBut = New System.Windows.Forms.Button()
+        Me.barcodebut = New System.Windows.Forms.Button()
+        Me.printBut = New System.Windows.Forms.Button()
+        Me.undeletebut = New System.Windows.Forms.Button()
+        Me.deletebut = New System.Windows.Forms.Button()
+        Me.changebut = New System.Windows.Forms.Button()
+        Me.addbut = New System.Windows.Forms.Button()
+        Me.exitbut = New System.Windows.Forms.Button()
+        Me.totalPanel = New System.Windows.Forms.Panel()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.wsaleLabel = New System.Windows.Forms.Label()
+        Me.costLabel = New System.Windows.Forms.Label()
+        Me.bulkLabel = New System.Windows.Forms.Label()
+        Me.toppanel = New System.Windows.Forms.Panel()
+        Me.topbutpanel = New System.Windows.Forms.Panel()
+        Me.tmaxbut = New System.Windows.Forms.Button()
+        Me.texitbut = New System.Windows.Forms.Button()
+        Me.Tminbut = New System.Windows.Forms.Button()
+        Me.toplabel = New System.Windows.Forms.Label()
+        Me.botpanel = New System.Windows.Forms.Panel()
+        Me.helpbox = New System.Windows.Forms.Label()
+        Me.PrintDocument1 = New System.Drawing.Printing.PrintDocument()
+        Me.helpBut = New System.Windows.Forms.Button()
+        Me.pointcol = New System.Windows.Forms.ColumnHeader()
+        Me.binCol = New System.Windows.Forms.ColumnHeader()
+        Me.docBut = New System.Windows.Forms.Button()
+        Me.DateCol = New Windows.Forms.ColumnHeader()
+        Me.tempCol = New Windows.Forms.ColumnHeader()
+        Me.hireCol = New Windows.Forms.ColumnHeader()
+        Me.Label2 = New Windows.Forms.Label()
+        Me.Label3 = New Windows.Forms.Label()
+        Me.Label4 = New Windows.Forms.Label()
+        Me.Label8 = New Windows.Forms.Label()
+        Me.Label17 = New Windows.Forms.Label()
+        Me.NormLabel = New Windows.Forms.Label()
+        Me.Label15 = New System.Windows.Forms.Label()
+        Me.OrderLabel = New System.Windows.Forms.Label()
+        Me.Label13 = New System.Windows.Forms.Label()
+        Me.PackLabel = New System.Windows.Forms.Label()
+        Me.taxLabel = New System.Windows.Forms.Label()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.tradeLabel = New System.Windows.Forms.Label()
+        Me.Label19 = New System.Windows.Forms.Label()
+        Me.messbut = New System.Windows.Forms.Button()
+        Me.Label20 = New System.Windows.Forms.Label()
+        Me.ReorderLabel = New System.Windows.Forms.Label()
+        Me.messageLabel = New System.Windows.Forms.Label()
+        Me.TaxCk = New System.Windows.Forms.CheckBox()
+        Me.Label11 = New System.Windows.Forms.Label()
+        Me.retailLabel = New System.Windows.Forms.Label()
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.PictureBox1 = New System.Windows.Forms.PictureBox()
+        Me.picturePanel = New System.Windows.Forms.Panel()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.upPicBut = New System.Windows.Forms.Button()
+        Me.maxpicBut = New System.Windows.Forms.Button()
+        Me.dnpicbut = New System.Windows.Forms.Button()
+        Me.exPicbut = New System.Windows.Forms.Button()
+        Me.viewPicCk = New System.Windows.Forms.CheckBox()
+        Me.findPanel = New System.Windows.Forms.Panel()
+        Me.Findallbut = New System.Windows.Forms.Button()
+        Me.reordCk = New System.Windows.Forms.CheckBox()
+        Me.groupCk = New System.Windows.Forms.CheckBox()
+        Me.catalogCk = New System.Windows.Forms.CheckBox()
+        Me.descripCk = New System.Windows.Forms.CheckBox()
+        Me.partnumCk = New System.Windows.Forms.CheckBox()
+        Me.listFindbut = New System.Windows.Forms.Button()
+        Me.exitfindbut = New System.Windows.Forms.Button()
+        Me.findBox = New System.Windows.Forms.TextBox()
+        Me.suppLabel = New System.Windows.Forms.Label()
+        Me.catLabel = New System.Windows.Forms.Label()
+        Me.suppbut = New System.Windows.Forms.Button()
+        Me.catbut = New System.Windows.Forms.Button()
+        Me.Label14 = New System.Windows.Forms.Label()
+        Me.savebut = New System.Windows.Forms.Button()
+        Me.Label18 = New System.Windows.Forms.Label()
+        Me.PictureBox2 = New System.Windows.Forms.PictureBox()
+        Me.Label24 = New System.Windows.Forms.Label()
+        Me.Label23 = New System.Windows.Forms.Label()
+        Me.Label22 = New System.Windows.Forms.Label()
+        Me.Label21 = New System.Windows.Forms.Label()
+        Me.Label25 = New System.Windows.Forms.Label()
+        Me.PartsSalesBut = New System.Windows.Forms.Button()
+        Me.printCatGpBut = New System.Windows.Forms.Button()
+        Me.YearOPT2 = New System.Windows.Forms.RadioButton()
+        Me.YearOPT1 = New System.Windows.Forms.RadioButton()
+        Me.grafhsalescatBut = New System.Windows.Forms.Button()
+        Me.Label33 = New System.Windows.Forms.Label()
+        Me.Label32 = New System.Windows.Forms.Label()
+        Me.clientbut = New System.Windows.Forms.Button()
+        Me.bulkCk = New System.Windows.Forms.CheckBox()
+        Me.TradeCk = New System.Windows.Forms.CheckBox()
+        Me.RetailCk = New System.Windows.Forms.CheckBox()
+        Me.wholesaleCk = New System.Windows.Forms.CheckBox()
+        Me.letterheadCk = New System.Windows.Forms.CheckBox()
+        Me.diffBut = New System.Windows.Forms.Button()
+        Me.partprnBut = New System.Windows.Forms.Button()
+        Me.Panel3 = New System.Windows.Forms.Panel()
+        Me.PrintPanel = New System.Windows.Forms.Panel()
+        Me.refreshBut = New System.Windows.Forms.Button()
+        Me.HotKeyPanel = New System.Windows.Forms.Panel()
+        Me.m4 = New System.Windows.Forms.Button()
+        Me.m3 = New System.Windows.Forms.Button()
+        Me.m2 = New System.Windows.Forms.Button()
+        Me.m1 = New System.Windows.Forms.Button()
+        Me.HotkeyExit = New System.Windows.Forms.Button()
+        Me.b40 = New System.Windows.Forms.Button()
+        Me.b39 = New System.Windows.Forms.Button()
+        Me.b38 = New System.Windows.Forms.Button()
+        Me.b37 = New System.Windows.Forms.Button()
+        Me.b36 = New System.Windows.Forms.Button()
+        Me.b35 = New System.Windows.Forms.Button()
+        Me.b34 = New System.Windows.Forms.Button()
+        Me.b32 = New System.Windows.Forms.Button()
+        Me.b31 = New System.Windows.Forms.Button()
+        Me.b30 = New System.Windows.Forms.Button()
+        Me.b29 = New System.Windows.Forms.Button()
+        Me.b28 = New System.Windows.Forms.Button()
+        Me.b27 = New System.Windows.Forms.Button()
+        Me.b26 = New System.Windows.Forms.Button()
+        Me.b24 = New System.Windows.Forms.Button()
+        Me.b23 = New System.Windows.Forms.Button()
+        Me.b22 = New System.Windows.Forms.Button()
+        Me.b21 = New System.Windows.Forms.Button()
+        Me.b20 = New System.Windows.Forms.Button()
+        Me.b19 = New System.Windows.Forms.Button()
+        Me.b18 = New System.Windows.Forms.Button()
+        Me.b16 = New System.Windows.Forms.Button()
+        Me.b15 = New System.Windows.Forms.Button()
+        Me.b14 = New System.Windows.Forms.Button()
+        Me.b13 = New System.Windows.Forms.Button()
+        Me.b12 = New System.Windows.Forms.Button()
+        Me.b11 = New System.Windows.Forms.Button()
+        Me.b10 = New System.Windows.Forms.Button()
+        Me.b8 = New System.Windows.Forms.Button()
+        Me.b7 = New System.Windows.Forms.Button()
+        Me.b6 = New System.Windows.Forms.Button()
+        Me.b5 = New System.Windows.Forms.Button()
+        Me.b4 = New System.Windows.Forms.Button()
+        Me.b3 = New System.Windows.Forms.Button()
+        Me.b2 = New System.Windows.Forms.Button()
+        Me.b33 = New System.Windows.Forms.Button()
+        Me.b25 = New System.Windows.Forms.Button()
+        Me.b17 = New System.Windows.Forms.Button()
+        Me.b9 = New System.Windows.Forms.Button()
+        Me.b1 = New System.Windows.Forms.Button()
+        Me.hotkeyBut = New System.Windows.Forms.Button()
+        Me.openSBarBut = New System.Windows.Forms.Button()
+        Me.scrollPanel = New System.Windows.Forms.Panel()
+        Me.openBut = New Button()
+        Me.LeftBut = New System.Windows.Forms.Button()
+        Me.PDnBut = New System.Windows.Forms.Button()
+        Me.DnBut = New System.Windows.Forms.Button()
+        Me.RighBut = New System.Windows.Forms.Button()
+        Me.PUpBut = New System.Windows.Forms.Button()
+        Me.upBut = New System.Windows.Forms.Button()
+        Me.PBotBut = New Button()
+        Me.PTopBut = New Button()
+        Me.Stkcol = New System.Windows.Forms.ColumnHeader()
+        Me.binCk = New System.Windows.Forms.CheckBox()
+        Me.noteCk = New Windows.Forms.CheckBox()
+        Me.catck = New Windows.Forms.CheckBox()
+        Me.suppck = New Windows.Forms.CheckBox()
+        Me.Label10 = New Windows.Forms.Label()
+        Me.Panel1 = New Windows.Forms.Panel()
+        Me.Label12 = New Windows.Forms.Label()
+        Me.findLabel = New Windows.Forms.Label()
+        Me.CountLabel = New Windows.Forms.Label()
+        Me.BuildBut = New Windows.Forms.Button()
+        Me.linkCk = New Windows.Forms.CheckBox()
+        Me.BuildCk = New Windows.Forms.CheckBox()
+        Me.partSalesBut = New Windows.Forms.Button()
+        Me.BackOrderCk = New Windows.Forms.CheckBox()
+        Me.picBut = New Windows.Forms.Button()
+        Me.Label34 = New Windows.Forms.Label()
+        Me.Label35 = New Windows.Forms.Label()
+        Me.bkorderLabel = New Windows.Forms.Label()
+        Me.Label31 = New Windows.Forms.Label()
+        Me.Label28 = New Windows.Forms.Label()
+        Me.Label26 = New Windows.Forms.Label()
+        Me.Label16 = New Windows.Forms.Label()
+        Me.exitprintbut = New Windows.Forms.Button()
+        Me.orderbut = New Windows.Forms.Button()
+        Me.printmarkBut = New Windows.Forms.Button()
+        Me.PrintNoteBut = New Windows.Forms.Button()
+        Me.printlistbut = New Windows.Forms.Button()
+        Me.StkValueBut = New Windows.Forms.Button()
+        Me.salesAllGraphBut = New Windows.Forms.Button()
+        Me.totvalueBut = New Windows.Forms.Button()
+        Me.Label29 = New Windows.Forms.Label()
+        Me.PictureBox3 = New Windows.Forms.PictureBox()
+        Me.salesSpredBut = New Windows.Forms.Button()
+        Me.Label30 = New Windows.Forms.Label()
+        Me.Panel4 = New Windows.Forms.Panel()
+        Me.deadBut = New Windows.Forms.Button()
+        Me.monthPanel = New Windows.Forms.Panel()
+        Me.monthOPT12 = New Windows.Forms.RadioButton()
+        Me.monthOPT11 = New Windows.Forms.RadioButton()
+        Me.monthOPT7 = New Windows.Forms.RadioButton()
+        Me.monthOPT10 = New Windows.Forms.RadioButton()
+        Me.monthOPT9 = New Windows.Forms.RadioButton()
+        Me.monthOPT8 = New Windows.Forms.RadioButton()
+        Me.monthOPT6 = New Windows.Forms.RadioButton()
+        Me.monthOPT5 = New Windows.Forms.RadioButton()
+        Me.monthOPT4 = New Windows.Forms.RadioButton()
+        Me.monthOPT3 = New Windows.Forms.RadioButton()
+        Me.monthOPT2 = New Windows.Forms.RadioButton()
+        Me.monthOPT1 = New Windows.Forms.RadioButton()
+        Me.yearCK = New Windows.Forms.CheckBox()
+        Me.YearOPT3 = New Windows.Forms.RadioButton()
+        Me.Label1 = New Windows.Forms.Label()
+        Me.BuyLabel = New Windows.Forms.Label()
+        Me.DepLabel = New Windows.Forms.Label()
+        Me.DepthLabel = New Windows.Forms.Label()
+        Me.WidLabel = New Windows.Forms.Label()
+        Me.WidthLabel = New Windows.Forms.Label()
+        Me.Label37 = New Windows.Forms.Label()
+        Me.HeightLabel = New Windows.Forms.Label()
+        Me.Label27 = New Windows.Forms.Label()
+        Me.WeightLabel = New Windows.Forms.Label()
+        Me.qutstockbut = New Windows.Forms.Button()
+        Me.grafhsalessupplierBut = New Windows.Forms.Button()
+        Me.sales1suppBut = New Windows.Forms.Button()
+        Me.ChCatBut = New Windows.Forms.Button()
+        Me.ChGroupBut = New Windows.Forms.Button()
+        Me.ChSuppBut = New Windows.Forms.Button()
+        Me.Label36 = New Windows.Forms.Label()
+        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PictureBox3, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.listPanel.SuspendLayout()
+        Me.picturePanel.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        Me.findPanel.SuspendLayout()
+        Me.Panel1.SuspendLayout()
+        Me.totalPanel.SuspendLayout()
+        Me.toppanel.SuspendLayout()
+        Me.topbutpanel.SuspendLayout()
+        Me.botpanel.SuspendLayout()
+        Me.Panel4.SuspendLayout()
+        Me.monthPanel.SuspendLayout()
+        Me.Panel3.SuspendLayout()
+        Me.PrintPanel.SuspendLayout()
+        Me.HotKeyPanel.SuspendLayout()
+        Me.scrollPanel.SuspendLayout()
+        Me.SuspendLayout()
+        Me.Listall.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.recnumCol, Me.Partcol, Me.catlogCol, Me.groupCol, Me.namecol, Me.rolbackCol, Me.catCol, Me.StockCol, Me.priceCol, Me.SuppCol, Me.pointcol, Me.binCol, Me.DateCol, Me.tempCol, Me.hireCol, Me.Stkcol})
+        '
+        'okbut
+        '
+        Me.okbut.Location = New System.Drawing.Point(3, 3)
+        Me.okbut.Name = "okbut"
+        Me.okbut.Text = "okbut"
+        Me.listPanel.Controls.Add(Me.okbut)
+        '
+        'findBut
+        '
+        Me.findBut.Location = New System.Drawing.Point(93, 3)
+        Me.findBut.Name = "findBut"
+        Me.findBut.Text = "findBut"
+        Me.listPanel.Controls.Add(Me.findBut)
+        '
+        'barcodebut
+        '
+        Me.barcodebut.Location = New System.Drawing.Point(3, 29)
+        Me.barcodebut.Name = "barcodebut"
+        Me.barcodebut.Text = "barcodebut"
+        Me.listPanel.Controls.Add(Me.barcodebut)
+        '
+        'printBut
+        '
+        Me.printBut.Location = New System.Drawing.Point(93, 29)
+        Me.printBut.Name = "printBut"
+        Me.printBut.Text = "printBut"
+        Me.listPanel.Controls.Add(Me.printBut)
+        '
+        'undeletebut
+        '
+        Me.undeletebut.Location = New System.Drawing.Point(3, 55)
+        Me.undeletebut.Name = "undeletebut"
+        Me.undeletebut.Text = "undeletebut"
+        Me.listPanel.Controls.Add(Me.undeletebut)
+        '
+        'deletebut
+        '
+        Me.deletebut.Location = New System.Drawing.Point(93, 55)
+        Me.deletebut.Name = "deletebut"
+        Me.deletebut.Text = "deletebut"
+        Me.listPanel.Controls.Add(Me.deletebut)
+        '
+        'changebut
+        '
+        Me.changebut.Location = New System.Drawing.Point(3, 81)
+        Me.changebut.Name = "changebut"
+        Me.changebut.Text = "changebut"
+        Me.listPanel.Controls.Add(Me.changebut)
+        '
+        'addbut
+        '
+        Me.addbut.Location = New System.Drawing.Point(93, 81)
+        Me.addbut.Name = "addbut"
+        Me.addbut.Text = "addbut"
+        Me.listPanel.Controls.Add(Me.addbut)
+        '
+        'exitbut
+        '
+        Me.exitbut.Location = New System.Drawing.Point(3, 107)
+        Me.exitbut.Name = "exitbut"
+        Me.exitbut.Text = "exitbut"
+        Me.listPanel.Controls.Add(Me.exitbut)
+        '
+        'docBut
+        '
+        Me.docBut.Location = New System.Drawing.Point(93, 107)
+        Me.docBut.Name = "docBut"
+        Me.docBut.Text = "docBut"
+        Me.listPanel.Controls.Add(Me.docBut)
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(3, 133)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Text = "Label2"
+        Me.listPanel.Controls.Add(Me.Label2)
+        '
+        'Label3
+        '
+        Me.Label3.Location = New System.Drawing.Point(93, 133)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Text = "Label3"
+        Me.listPanel.Controls.Add(Me.Label3)
+        '
+        'Label4
+        '
+        Me.Label4.Location = New System.Drawing.Point(3, 159)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Text = "Label4"
+        Me.listPanel.Controls.Add(Me.Label4)
+        '
+        'Label8
+        '
+        Me.Label8.Location = New System.Drawing.Point(93, 159)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Text = "Label8"
+        Me.listPanel.Controls.Add(Me.Label8)
+        '
+        'Label19
+        '
+        Me.Label19.Location = New System.Drawing.Point(3, 185)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Text = "Label19"
+        Me.listPanel.Controls.Add(Me.Label19)
+        '
+        'PictureBox1
+        '
+        Me.PictureBox1.Name = "PictureBox1"
+        Me.picturePanel.Controls.Add(Me.PictureBox1)
+        '
+        'Panel2
+        '
+        Me.Panel2.Name = "Panel2"
+        Me.picturePanel.Controls.Add(Me.Panel2)
+        '
+        'upPicBut
+        '
+        Me.upPicBut.Name = "upPicBut"
+        Me.upPicBut.Text = "upPicBut"
+        Me.Panel2.Controls.Add(Me.upPicBut)
+        '
+        'maxpicBut
+        '
+        Me.maxpicBut.Name = "maxpicBut"
+        Me.maxpicBut.Text = "maxpicBut"
+        Me.Panel2.Controls.Add(Me.maxpicBut)
+        '
+        'dnpicbut
+        '
+        Me.dnpicbut.Name = "dnpicbut"
+        Me.dnpicbut.Text = "dnpicbut"
+        Me.Panel2.Controls.Add(Me.dnpicbut)
+        '
+        'exPicbut
+        '
+        Me.exPicbut.Name = "exPicbut"
+        Me.exPicbut.Text = "exPicbut"
+        Me.Panel2.Controls.Add(Me.exPicbut)
+        Me.findPanel.Controls.Add(Me.Findallbut)
+        Me.findPanel.Controls.Add(Me.groupCk)
+        Me.findPanel.Controls.Add(Me.catalogCk)
+        Me.findPanel.Controls.Add(Me.descripCk)
+        Me.findPanel.Controls.Add(Me.partnumCk)
+        Me.findPanel.Controls.Add(Me.listFindbut)
+        Me.findPanel.Controls.Add(Me.exitfindbut)
+        Me.findPanel.Controls.Add(Me.findBox)
+        Me.findPanel.Controls.Add(Me.Label14)
+        Me.findPanel.Controls.Add(Me.savebut)
+        '
+        'Label18
+        '
+        Me.Label18.Name = "Label18"
+        Me.Label18.Text = "Label18"
+        Me.findPanel.Controls.Add(Me.Label18)
+        '
+        'PictureBox2
+        '
+        Me.PictureBox2.Name = "PictureBox2"
+        Me.findPanel.Controls.Add(Me.PictureBox2)
+        '
+        'Label24
+        '
+        Me.Label24.Location = New System.Drawing.Point(93, 185)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Text = "Label24"
+        Me.listPanel.Controls.Add(Me.Label24)
+        '
+        'Label23
+        '
+        Me.Label23.Location = New System.Drawing.Point(3, 211)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Text = "Label23"
+        Me.listPanel.Controls.Add(Me.Label23)
+        '
+        'Label22
+        '
+        Me.Label22.Location = New System.Drawing.Point(93, 211)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Text = "Label22"
+        Me.listPanel.Controls.Add(Me.Label22)
+        '
+        'Label21
+        '
+        Me.Label21.Location = New System.Drawing.Point(3, 237)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Text = "Label21"
+        Me.listPanel.Controls.Add(Me.Label21)
+        Me.findPanel.Controls.Add(Me.Label25)
+        '
+        'hotkeyBut
+        '
+        Me.hotkeyBut.Location = New System.Drawing.Point(93, 237)
+        Me.hotkeyBut.Name = "hotkeyBut"
+        Me.hotkeyBut.Text = "hotkeyBut"
+        Me.listPanel.Controls.Add(Me.hotkeyBut)
+        '
+        'binCk
+        '
+        Me.binCk.Location = New System.Drawing.Point(3, 263)
+        Me.binCk.Name = "binCk"
+        Me.binCk.Text = "binCk"
+        Me.listPanel.Controls.Add(Me.binCk)
+        '
+        'noteCk
+        '
+        Me.noteCk.Location = New System.Drawing.Point(93, 263)
+        Me.noteCk.Name = "noteCk"
+        Me.noteCk.Text = "noteCk"
+        Me.listPanel.Controls.Add(Me.noteCk)
+        Me.findPanel.Controls.Add(Me.Panel1)
+        '
+        'BuildBut
+        '
+        Me.BuildBut.Location = New System.Drawing.Point(3, 289)
+        Me.BuildBut.Name = "BuildBut"
+        Me.BuildBut.Text = "BuildBut"
+        Me.listPanel.Controls.Add(Me.BuildBut)
+        '
+        'partSalesBut
+        '
+        Me.partSalesBut.Location = New System.Drawing.Point(93, 289)
+        Me.partSalesBut.Name = "partSalesBut"
+        Me.partSalesBut.Text = "partSalesBut"
+        Me.listPanel.Controls.Add(Me.partSalesBut)
+        '
+        'picBut
+        '
+        Me.picBut.Location = New System.Drawing.Point(3, 315)
+        Me.picBut.Name = "picBut"
+        Me.picBut.Text = "picBut"
+        Me.listPanel.Controls.Add(Me.picBut)
+        '
+        'Label34
+        '
+        Me.Label34.Location = New System.Drawing.Point(93, 315)
+        Me.Label34.Name = "Label34"
+        Me.Label34.Text = "Label34"
+        Me.listPanel.Controls.Add(Me.Label34)
+        '
+        'ChCatBut
+        '
+        Me.ChCatBut.Location = New System.Drawing.Point(3, 341)
+        Me.ChCatBut.Name = "ChCatBut"
+        Me.ChCatBut.Text = "ChCatBut"
+        Me.listPanel.Controls.Add(Me.ChCatBut)
+        '
+        'ChGroupBut
+        '
+        Me.ChGroupBut.Location = New System.Drawing.Point(93, 341)
+        Me.ChGroupBut.Name = "ChGroupBut"
+        Me.ChGroupBut.Text = "ChGroupBut"
+        Me.listPanel.Controls.Add(Me.ChGroupBut)
+        '
+        'ChSuppBut
+        '
+        Me.ChSuppBut.Location = New System.Drawing.Point(3, 367)
+        Me.ChSuppBut.Name = "ChSuppBut"
+        Me.ChSuppBut.Text = "ChSuppBut"
+        Me.listPanel.Controls.Add(Me.ChSuppBut)
+        Me.InitializeComponentPart2()
+        Me.InitializeComponentPart3()
+        Me.InitializeComponentPart4()
+    End Sub
+
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.

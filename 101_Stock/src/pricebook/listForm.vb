@@ -101,7 +101,6 @@ Partial Class listForm
     Public caption As String
     Private Hgt As Integer
     Private topp As Integer
-    Private Ht As Integer
     Private Ipos As Integer
 End Class
 End Namespace
