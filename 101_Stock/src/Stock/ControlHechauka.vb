@@ -13,8 +13,8 @@ Partial Public Class ControlHechauka
     Private Producto As New SentProducto.Producto
     Private ProductoSucursal As New SentProductosucursal.Productosucursal
     Private ventas As New SentVentas.Ventas
-    Private SentFamilia As New sentFamilia.Familia
-    Private SentLinea As New SentLinea.sentLinea
+    Private SentFamilia As New SentFamilia.frmFamilia
+    Private SentLinea As New SentLinea.linea
     Private SentRubro As New sentRubro.Rubro
 
     Private directorio As String = ""

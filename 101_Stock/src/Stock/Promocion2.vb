@@ -1,7 +1,7 @@
 Imports vb = Microsoft.VisualBasic
 Namespace Stock
 Partial Public Class Promocion2
-    Dim SentComprobante As New SentTipoComprobante.TipoComprobante
+    Dim SentComprobante As New SentComprobante.Comprobante
     Dim SentPromocion As New SentPromocion.Sentpromocion
     Dim SentMantenimientoPrecio As New sentMantenimientoPrecio.sentMantenimientoPrecio
     Dim CargarDatos As Boolean = True

@@ -17,8 +17,8 @@ Partial Public Class inventariomigr
     Dim Inventario As New QuaneRio.Inventario
     Dim Producto As New SentProducto.Producto
     Dim ProductoSucursal As New SentProductosucursal.Productosucursal
-    Dim SentFamilia As New sentFamilia.Familia
-    Dim SentLinea As New SentLinea.sentLinea
+    Dim SentFamilia As New SentFamilia.frmFamilia
+    Dim SentLinea As New SentLinea.linea
     Dim SentRubro As New sentRubro.Rubro
     Dim directorio As String = ""
     Dim Archivos As OpenFileDialog

@@ -19,8 +19,8 @@ Partial Public Class productosplanilla
     Dim Proveedor As New SentProiveedor.Proveedor
     Dim Producto As New SentProducto.Producto
     Dim ProductoSucursal As New SentProductosucursal.Productosucursal
-    Dim SentFamilia As New sentFamilia.Familia
-    Dim SentLinea As New SentLinea.sentLinea
+    Dim SentFamilia As New SentFamilia.frmFamilia
+    Dim SentLinea As New SentLinea.linea
     Dim SentRubro As New sentRubro.Rubro
     Dim directorio As String = ""
     Dim Archivos As System.Windows.Forms.OpenFileDialog

@@ -6,8 +6,8 @@ Partial Public Class productosprecio
     Private Proveedor As New SentProiveedor.Proveedor()
     Private Producto As New SentProducto.Producto()
     Private Precio As New SentPrecio.Precio()
-    Private SentFamilia As New sentFamilia.Familia()
-    Private SentLinea As New SentLinea.sentLinea()
+    Private SentFamilia As New SentFamilia.frmFamilia()
+    Private SentLinea As New SentLinea.linea()
     Private SentRubro As New sentRubro.Rubro()
     Private SentLista As New sentLista.sentLista()
 
