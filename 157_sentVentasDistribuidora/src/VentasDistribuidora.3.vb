@@ -84,7 +84,7 @@ Partial Public Class VentasDistribuidora
         ' Numbering and the DETPC counter use the parent branch when the branch has one, and fall
         ' back to codSucursal otherwise. The sale row and the stock movements always use
         ' codSucursal itself.
-        Dim codSuc As Long = Validar_Tabla("isnull(CODSUCURSALPERTENECE, 0)", "SUCURSAL", "CODSUCURSAL", codSucursal, codEmpresa)
+        Dim codSuc As Long = sentFuncion.Validar_Tabla("isnull(CODSUCURSALPERTENECE, 0)", "SUCURSAL", "CODSUCURSAL", codSucursal, codEmpresa)
         If codSuc = 0 Then
             codSuc = codSucursal
         End If
@@ -456,7 +456,7 @@ Partial Public Class VentasDistribuidora
                 ' The credit-note comprobante comes from the TIPOCOMPROBANTE row flagged NCREDITO
                 ' = 1. When none is found, the first note's CODFORCOBRO is used instead, and that
                 ' value is kept for the remaining notes because it is no longer 0.
-                codcomprobantenota = Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NCREDITO", 1, codEmpresa)
+                codcomprobantenota = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NCREDITO", 1, codEmpresa)
                 For i = 0 To dtNotaCredito.Rows.Count - 1
                     linea = dtNotaCredito.Rows(i).Item("Linea")
                     rowFormaCobro = dtFormaCobro.Rows.Find(linea)
@@ -491,8 +491,8 @@ Partial Public Class VentasDistribuidora
             ' importe holds the last instalment's converted amount, or Nothing when no instalment
             ' was written. The audit receives cmd, which is bound to tran, so it can run inside
             ' the same transaction; its parameters are cleared first.
-            auditoria.InsertarMovimiento("Ventas", Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", codSucursal, codEmpresa), Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "CODCOMPROBANTE", codComprobante, codEmpresa) & "  ", numero, Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA", codMoneda, codEmpresa), cotizacion1, cotizacion2, fechaVenta, Now.ToShortDateString, _
-                                     "CLIENTE : " & Descripcion_Tabla("RTRIM(APELLIDO) + ' ' + RTRIM(NOMBRE)", "CLIENTES", "CODCLIENTE", codCliente, codEmpresa), importe, detalles.Rows.Count, 1, 0, 0, codUsuario, codEmpresa, cmd)
+            auditoria.InsertarMovimiento("Ventas", sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", codSucursal, codEmpresa), sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "CODCOMPROBANTE", codComprobante, codEmpresa) & "  ", numero, sentFuncion.Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA", codMoneda, codEmpresa), cotizacion1, cotizacion2, fechaVenta, Now.ToShortDateString, _
+                                     "CLIENTE : " & sentFuncion.Descripcion_Tabla("RTRIM(APELLIDO) + ' ' + RTRIM(NOMBRE)", "CLIENTES", "CODCLIENTE", codCliente, codEmpresa), importe, detalles.Rows.Count, 1, 0, 0, codUsuario, codEmpresa, cmd)
             ' Commit happens only after the sale, details, stock, quote link, receivables, receipt
             ' and audit have all run. A failure anywhere before this point leaves nothing saved.
             tran.Commit()
