@@ -1,0 +1,13 @@
+-- Kinds of voucher (invoice, credit note, adjustment ...): the audit writes and most movements look them up.
+CREATE TABLE TIPOCOMPROBANTE (
+    CODCOMPROBANTE NUMERIC(18,0) NOT NULL PRIMARY KEY,
+    CODEMPRESA NUMERIC(18,0),
+    NUMTIPOCOMPRO VARCHAR(10),
+    DESCOMPROBANTE VARCHAR(100),
+    CODPLANCUENTA NUMERIC(18,0),
+    ELECTRONICO INT,
+    VENTAS INT,
+    REMISION INT,
+    USUGRA VARCHAR(50),
+    FECGRA DATETIME
+);
