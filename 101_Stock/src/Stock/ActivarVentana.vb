@@ -371,7 +371,7 @@ Partial Public Class ActivarVentana
         Me.TextBox1.DataBindings.Add(New Binding("Text", ds, "Table.IP"))
         Me.DsMover.Dispose()
         Me.DsMover.Clear()
-        Me.DsMover = Me.sentPc.DsRecorrerDescripcion(SucCodigo, Val(Me.TextBox1.Text), EmpCodigo)
+        Me.DsMover = Me.sentPc.DsRecorrerDescripcion(SucCodigo, Me.TextBox1.Text, EmpCodigo)
         Me.TextBox2.DataBindings.Add(New Binding("Text", DsMover, "Table.Nombre"))
         Me.TextBox3.DataBindings.Add(New Binding("Text", DsMover, "Table.Descripcion"))
         Me.TextBox4.DataBindings.Add(New Binding("Text", DsMover, "Table.Numsucursal"))

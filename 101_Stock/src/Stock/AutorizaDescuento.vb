@@ -284,7 +284,7 @@ Partial Public Class AutorizaDescuento
         TextBox1.DataBindings.Add(New Binding("Text", ds, "Table.IP"))
         DsMover.Dispose()
         DsMover.Clear()
-        DsMover = sentPc.DsRecorrerDescripcion(Principal.SucCodigo, Val(TextBox1.Text), Principal.EmpCodigo)
+        DsMover = sentPc.DsRecorrerDescripcion(Principal.SucCodigo, TextBox1.Text, Principal.EmpCodigo)
         TextBox2.DataBindings.Add(New Binding("Text", DsMover, "Table.Nombre"))
         TextBox4.DataBindings.Add(New Binding("Text", DsMover, "Table.Numsucursal"))
         TextBox4.DataBindings.Add(New Binding("Tag", DsMover, "Table.Codsucursal"))
