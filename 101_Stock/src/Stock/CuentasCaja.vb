@@ -529,7 +529,7 @@ Partial Public Class CuentasCaja
                 TextBox3.Focus()
             Else
                 TextBox3.Text = sentFuncion.Descripcion_Tabla("RTRIM(DESCONCEPTO)", "CUENTACAJA", "NUMCUENTA", TextBox1.Text, EmpCodigo)
-                CargarGrilla(TextBox1.Tag, TextBox2.Tag)
+                CargarGrilla(TextBox1.Text.Trim, TextBox2.Tag)
             End If
         Else
             Limpiar()
