@@ -645,7 +645,7 @@ Partial Public Class FrmHabitaciones
     Private Async Function ObtenerHabitacionesAsync() As Task(Of DataTable)
 
         Return Await Task.Run(Function()
-                                  Dim oHabitacion As New Habitacion
+                                  Dim oHabitacion As New SentHabitacion.Habitacion
                                   Return oHabitacion.ObtenerHabitaciones(Principal.EmpCodigo,
                                                                Principal.SucCodigo)
                               End Function)
@@ -742,7 +742,7 @@ Partial Public Class FrmHabitaciones
                     Dim dtEstadia As DataTable =
                     Await Task.Run(Function()
 
-                                       Dim oHabitacion As New Habitacion
+                                       Dim oHabitacion As New SentHabitacion.Habitacion
 
                                        Return oHabitacion.IniciarEstadia(
                                            Principal.EmpCodigo,
