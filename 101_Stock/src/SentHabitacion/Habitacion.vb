@@ -109,32 +109,25 @@ Public Class Habitacion
             Throw New InvalidOperationException("La habitación no posee una tarifa para este día y horario.")
         End If
 
-        Dim ser As New BD.ABD
-        Dim cnn As SqlConnection = ser.Abrir()
-        Dim trans As SqlTransaction = cnn.BeginTransaction(IsolationLevel.ReadCommitted)
         Dim codEstadia As Long
-        Try
-            Dim cmd As New SqlCommand("SELECT ISNULL(MAX(CODESTADIA), 0) + 1 FROM ESTADIA", cnn, trans)
-            codEstadia = CLng(cmd.ExecuteScalar())
-            cmd.CommandText = "INSERT INTO ESTADIA (CODESTADIA, CODHABITACION, CODTARIFAHABITACION, CODDIA, LINEATARIFA, FECHAINGRESO, CANTIDADPERSONAS, " &
-                "PRECIOBASE, PRECIOAPLICADO, TIEMPOBASE, TIEMPOADICIONAL, TIEMPOGRACIA, PRECIOADICIONAL, PRECIODORMIDA, DORMIDA, PRECIODORMIDAAPLICADO, " &
-                "IMPORTEPREVIODORMIDA, CODSUCURSAL, CODEMPRESA, CODUSUARIO, FECGRA) " &
-                "VALUES (@ESTADIA, @HABITACION, @TARIFA, @DIA, @LINEA, @INGRESO, 2, @PRECIO, @PRECIO, @TIEMPOBASE, @TIEMPOADICIONAL, " &
-                "ISNULL((SELECT MAX(TIEMPOGRACIA) FROM CONFIGURACION WHERE CODEMPRESA = @EMPRESA), 0), @PRECIOADICIONAL, @PRECIODORMIDA, 0, 0, 0, " &
-                "@SUCURSAL, @EMPRESA, @USUARIO, GETDATE())"
-            SentTablas.Consulta.Agregar(cmd, {"@ESTADIA", codEstadia, "@HABITACION", codHabitacion, "@TARIFA", linea("CODTARIFAHABITACION"), "@DIA", linea("CODDIA"),
-                "@LINEA", linea("LINEA"), "@INGRESO", ahora, "@PRECIO", linea("PRECIOBASE"), "@TIEMPOBASE", linea("TIEMPOBASE"),
-                "@TIEMPOADICIONAL", linea("TIEMPOADICIONAL"), "@PRECIOADICIONAL", linea("PRECIOADICIONAL"), "@PRECIODORMIDA", linea("PRECIODORMIDA"),
-                "@SUCURSAL", codSucursal, "@EMPRESA", codEmpresa, "@USUARIO", codUsuario})
-            cmd.ExecuteNonQuery()
-            CambiarEstado(cmd, codHabitacion, "OCU")
-            trans.Commit()
-        Catch
-            trans.Rollback()
-            Throw
-        Finally
-            ser.Cerrar(cnn)
-        End Try
+        SentTablas.Consulta.EnTransaccion(
+            Function(cmd)
+                cmd.CommandText = "SELECT ISNULL(MAX(CODESTADIA), 0) + 1 FROM ESTADIA"
+                codEstadia = CLng(cmd.ExecuteScalar())
+                cmd.CommandText = "INSERT INTO ESTADIA (CODESTADIA, CODHABITACION, CODTARIFAHABITACION, CODDIA, LINEATARIFA, FECHAINGRESO, CANTIDADPERSONAS, " &
+                    "PRECIOBASE, PRECIOAPLICADO, TIEMPOBASE, TIEMPOADICIONAL, TIEMPOGRACIA, PRECIOADICIONAL, PRECIODORMIDA, DORMIDA, PRECIODORMIDAAPLICADO, " &
+                    "IMPORTEPREVIODORMIDA, CODSUCURSAL, CODEMPRESA, CODUSUARIO, FECGRA) " &
+                    "VALUES (@ESTADIA, @HABITACION, @TARIFA, @DIA, @LINEA, @INGRESO, 2, @PRECIO, @PRECIO, @TIEMPOBASE, @TIEMPOADICIONAL, " &
+                    "ISNULL((SELECT MAX(TIEMPOGRACIA) FROM CONFIGURACION WHERE CODEMPRESA = @EMPRESA), 0), @PRECIOADICIONAL, @PRECIODORMIDA, 0, 0, 0, " &
+                    "@SUCURSAL, @EMPRESA, @USUARIO, GETDATE())"
+                SentTablas.Consulta.Agregar(cmd, {"@ESTADIA", codEstadia, "@HABITACION", codHabitacion, "@TARIFA", linea("CODTARIFAHABITACION"), "@DIA", linea("CODDIA"),
+                    "@LINEA", linea("LINEA"), "@INGRESO", ahora, "@PRECIO", linea("PRECIOBASE"), "@TIEMPOBASE", linea("TIEMPOBASE"),
+                    "@TIEMPOADICIONAL", linea("TIEMPOADICIONAL"), "@PRECIOADICIONAL", linea("PRECIOADICIONAL"), "@PRECIODORMIDA", linea("PRECIODORMIDA"),
+                    "@SUCURSAL", codSucursal, "@EMPRESA", codEmpresa, "@USUARIO", codUsuario})
+                cmd.ExecuteNonQuery()
+                CambiarEstado(cmd, codHabitacion, "OCU")
+                Return True
+            End Function)
         Return SentTablas.Consulta.Tabla("SELECT " & COLUMNAS_ESTADIA & "WHERE E.CODESTADIA = @ESTADIA", "@ESTADIA", codEstadia)
     End Function
 
@@ -197,28 +190,16 @@ Public Class Habitacion
 
     Private Shared Function Salida(ByVal codEstadia As Long, ByVal codHabitacion As Long, ByVal codUsuario As Long, ByVal cambios As String, ByVal condicion As String,
                                    ByVal ParamArray parametros() As Object) As Boolean
-        Dim ser As New BD.ABD
-        Dim cnn As SqlConnection = ser.Abrir()
-        Dim trans As SqlTransaction = cnn.BeginTransaction(IsolationLevel.ReadCommitted)
-        Try
-            Dim cmd As New SqlCommand("UPDATE ESTADIA SET " & cambios & "FECHASALIDA = GETDATE(), CODUSUARIOSALIDA = @USUARIO " &
-                "WHERE CODESTADIA = @ESTADIA AND CODHABITACION = @HABITACION AND FECHASALIDA IS NULL" & condicion, cnn, trans)
-            SentTablas.Consulta.Agregar(cmd, {"@USUARIO", codUsuario, "@ESTADIA", codEstadia, "@HABITACION", codHabitacion})
-            SentTablas.Consulta.Agregar(cmd, parametros)
-            If cmd.ExecuteNonQuery() = 0 Then
-                trans.Rollback()
-                Return False
-            End If
-            cmd.Parameters.Clear()
-            CambiarEstado(cmd, codHabitacion, "PEL")
-            trans.Commit()
-            Return True
-        Catch
-            trans.Rollback()
-            Throw
-        Finally
-            ser.Cerrar(cnn)
-        End Try
+        Return SentTablas.Consulta.EnTransaccion(
+            Function(cmd)
+                cmd.CommandText = "UPDATE ESTADIA SET " & cambios & "FECHASALIDA = GETDATE(), CODUSUARIOSALIDA = @USUARIO " &
+                    "WHERE CODESTADIA = @ESTADIA AND CODHABITACION = @HABITACION AND FECHASALIDA IS NULL" & condicion
+                SentTablas.Consulta.Agregar(cmd, {"@USUARIO", codUsuario, "@ESTADIA", codEstadia, "@HABITACION", codHabitacion})
+                SentTablas.Consulta.Agregar(cmd, parametros)
+                If cmd.ExecuteNonQuery() = 0 Then Return False
+                CambiarEstado(cmd, codHabitacion, "PEL")
+                Return True
+            End Function)
     End Function
 
     ''' <summary>
@@ -240,30 +221,18 @@ Public Class Habitacion
     ''' </summary>
     Public Function LiberarHabitacionManual(ByVal codEmpresa As Long, ByVal codSucursal As Long, ByVal codEstadia As Long, ByVal codHabitacion As Long,
                                             ByVal codUsuario As Long, ByVal observacion As String) As Boolean
-        Dim ser As New BD.ABD
-        Dim cnn As SqlConnection = ser.Abrir()
-        Dim trans As SqlTransaction = cnn.BeginTransaction(IsolationLevel.ReadCommitted)
-        Try
-            Dim cmd As New SqlCommand("UPDATE HABITACION SET CODESTADOHABITACION = (SELECT CODESTADOHABITACION FROM ESTADOHABITACION WHERE NUMESTADOHABITACION = 'LIB') " &
-                "WHERE CODHABITACION = @HABITACION AND CODESTADOHABITACION IN (SELECT CODESTADOHABITACION FROM ESTADOHABITACION WHERE NUMESTADOHABITACION IN ('PEL', 'LIM'))",
-                cnn, trans)
-            cmd.Parameters.AddWithValue("@HABITACION", codHabitacion)
-            If cmd.ExecuteNonQuery() = 0 Then
-                trans.Rollback()
-                Return False
-            End If
-            cmd.CommandText = "UPDATE ESTADIA SET FECHAINICIOLIMPIEZA = ISNULL(FECHAINICIOLIMPIEZA, GETDATE()), FECHAFINLIMPIEZA = GETDATE(), " &
-                "OBSERVACION = @OBSERVACION, CODUSUARIOLIMPIEZA = @USUARIO WHERE CODESTADIA = @ESTADIA AND CODHABITACION = @HABITACION"
-            SentTablas.Consulta.Agregar(cmd, {"@OBSERVACION", If(observacion, ""), "@USUARIO", codUsuario, "@ESTADIA", codEstadia})
-            cmd.ExecuteNonQuery()
-            trans.Commit()
-            Return True
-        Catch
-            trans.Rollback()
-            Throw
-        Finally
-            ser.Cerrar(cnn)
-        End Try
+        Return SentTablas.Consulta.EnTransaccion(
+            Function(cmd)
+                cmd.CommandText = "UPDATE HABITACION SET CODESTADOHABITACION = (SELECT CODESTADOHABITACION FROM ESTADOHABITACION WHERE NUMESTADOHABITACION = 'LIB') " &
+                    "WHERE CODHABITACION = @HABITACION AND CODESTADOHABITACION IN (SELECT CODESTADOHABITACION FROM ESTADOHABITACION WHERE NUMESTADOHABITACION IN ('PEL', 'LIM'))"
+                cmd.Parameters.AddWithValue("@HABITACION", codHabitacion)
+                If cmd.ExecuteNonQuery() = 0 Then Return False
+                cmd.CommandText = "UPDATE ESTADIA SET FECHAINICIOLIMPIEZA = ISNULL(FECHAINICIOLIMPIEZA, GETDATE()), FECHAFINLIMPIEZA = GETDATE(), " &
+                    "OBSERVACION = @OBSERVACION, CODUSUARIOLIMPIEZA = @USUARIO WHERE CODESTADIA = @ESTADIA AND CODHABITACION = @HABITACION"
+                SentTablas.Consulta.Agregar(cmd, {"@OBSERVACION", If(observacion, ""), "@USUARIO", codUsuario, "@ESTADIA", codEstadia})
+                cmd.ExecuteNonQuery()
+                Return True
+            End Function)
     End Function
 
     Private Shared Sub CambiarEstado(ByVal cmd As SqlCommand, ByVal codHabitacion As Long, ByVal estado As String)

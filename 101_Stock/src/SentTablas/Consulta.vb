@@ -54,21 +54,14 @@ Friend NotInheritable Class Consulta
     ''' rolls back and is thrown to the caller.
     ''' </summary>
     Public Shared Function Ejecutar(ByVal sql As String, ByVal ParamArray parametros() As Object) As Integer
-        Dim ser As New BD.ABD
-        Dim cnn As SqlConnection = ser.Abrir()
-        Dim trans As SqlTransaction = cnn.BeginTransaction(IsolationLevel.ReadCommitted)
-        Try
-            Dim cmd As New SqlCommand(sql, cnn, trans)
-            Agregar(cmd, parametros)
-            Dim filas As Integer = cmd.ExecuteNonQuery()
-            trans.Commit()
-            Return filas
-        Catch
-            trans.Rollback()
-            Throw
-        Finally
-            ser.Cerrar(cnn)
-        End Try
+        Dim filas As Integer
+        EnTransaccion(Function(cmd)
+                          cmd.CommandText = sql
+                          Agregar(cmd, parametros)
+                          filas = cmd.ExecuteNonQuery()
+                          Return True
+                      End Function)
+        Return filas
     End Function
 
     ''' <summary>
@@ -78,25 +71,40 @@ Friend NotInheritable Class Consulta
     ''' </summary>
     Public Shared Function Grabar(ByVal tabla As String, ByVal numero As String, ByVal descripcion As String, ByVal accion As Integer,
                                   ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal sql As String, ByVal ParamArray parametros() As Object) As Boolean
-        Dim ser As New BD.ABD
         Dim auditoria As New SentAuditoria.Auditoria
+        Try
+            Return EnTransaccion(Function(cmd)
+                                     cmd.CommandText = sql
+                                     Agregar(cmd, parametros)
+                                     cmd.ExecuteNonQuery()
+                                     cmd.Parameters.Clear()
+                                     auditoria.InsertarTabla(tabla, If(numero, ""), If(descripcion, ""), If(accion = INSERTAR, 1, 0), If(accion = MODIFICAR, 1, 0),
+                                                             If(accion = ELIMINAR, 1, 0), codUsuario, codEmpresa, cmd)
+                                     Return True
+                                 End Function)
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Runs accion with a command on a new connection's transaction: commits when it returns True,
+    ''' rolls back when it returns False or throws (the error goes on to the caller).
+    ''' </summary>
+    Public Shared Function EnTransaccion(ByVal accion As Func(Of SqlCommand, Boolean)) As Boolean
+        Dim ser As New BD.ABD
         Dim cnn As SqlConnection = ser.Abrir()
         Dim trans As SqlTransaction = cnn.BeginTransaction(IsolationLevel.ReadCommitted)
         Try
-            Dim cmd As New SqlCommand(sql, cnn, trans)
-            Agregar(cmd, parametros)
-            cmd.ExecuteNonQuery()
-            cmd.Parameters.Clear()
-            auditoria.InsertarTabla(tabla, If(numero, ""), If(descripcion, ""), If(accion = INSERTAR, 1, 0), If(accion = MODIFICAR, 1, 0),
-                                    If(accion = ELIMINAR, 1, 0), codUsuario, codEmpresa, cmd)
-            trans.Commit()
-            Return True
-        Catch ex As Exception
-            Try
-                trans.Rollback()
-            Catch exRoll As Exception
-            End Try
+            If accion(New SqlCommand("", cnn, trans)) Then
+                trans.Commit()
+                Return True
+            End If
+            trans.Rollback()
             Return False
+        Catch
+            trans.Rollback()
+            Throw
         Finally
             ser.Cerrar(cnn)
         End Try
