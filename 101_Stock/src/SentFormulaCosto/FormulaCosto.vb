@@ -23,12 +23,11 @@ Public Class FormulaCosto
                 Lineas(t, codigo, detalles)
                 t.Ejecutar("UPDATE DETPC SET ULTIMO = @NUMERO WHERE IP = @IP AND CODEMPRESA = @EMPRESA AND CODSUCURSAL = @SUCURSAL AND CODCOMPROBANTE = @COMPROBANTE",
                            "@NUMERO", libre, "@IP", ip & "", "@EMPRESA", codEmpresa, "@SUCURSAL", codSucursalPertenece, "@COMPROBANTE", codComprobante)
-                t.Auditar("Formula de Costo", CStr(libre), "Producto = " & codProducto & " Fecha = " & fecha & " Total = " & totalCosto, Sentencia.Accion.Insertar, codUsuario, codEmpresa)
+                t.Auditar("Formula de Costo", CStr(libre), "Producto = " & codProducto & " Fecha = " & fecha & " Total = " & totalCosto, SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa)
                 t.Confirmar()
                 Return codigo
             End Using
         Catch ex As Exception
-            MsgBox("Error" & vbNewLine & ex.Message)
             Return 0
         End Try
     End Function
@@ -46,12 +45,11 @@ Public Class FormulaCosto
                            Cabecera(codigo, numero, fecha, codSucursal, codComprobante, codMoneda, cotizacion1, cotizacion2, codProducto, totalCosto, codUsuario))
                 t.Ejecutar("DELETE FROM FORMULACOSTODETALLE WHERE CODFORMULA = @CODIGO", "@CODIGO", codigo)
                 Lineas(t, codigo, detalles)
-                t.Auditar("Formula de Costo", numero, "Producto = " & codProducto & " Fecha = " & fecha & " Total = " & totalCosto, Sentencia.Accion.Modificar, codUsuario, codEmpresa)
+                t.Auditar("Formula de Costo", numero, "Producto = " & codProducto & " Fecha = " & fecha & " Total = " & totalCosto, SentTablas.Consulta.MODIFICAR, codUsuario, codEmpresa)
                 t.Confirmar()
             End Using
             Return True
         Catch ex As Exception
-            MsgBox("Error" & vbNewLine & ex.Message)
             Return False
         End Try
     End Function
@@ -65,31 +63,30 @@ Public Class FormulaCosto
         Try
             Using t As New Sentencia
                 t.Ejecutar("DELETE FROM FORMULACOSTODETALLE WHERE CODFORMULA = @CODIGO DELETE FROM FORMULACOSTO WHERE CODFORMULA = @CODIGO", "@CODIGO", codigo)
-                t.Auditar("Formula de Costo", numero, "Sucursal = " & codSucursal & " Fecha = " & fecha & " Total = " & totalCosto & " Lineas = " & detalles.Rows.Count, Sentencia.Accion.Eliminar, codUsuario, codEmpresa)
+                t.Auditar("Formula de Costo", numero, "Sucursal = " & codSucursal & " Fecha = " & fecha & " Total = " & totalCosto & " Lineas = " & detalles.Rows.Count, SentTablas.Consulta.ELIMINAR, codUsuario, codEmpresa)
                 t.Confirmar()
             End Using
             Return True
         Catch ex As Exception
-            MsgBox("Error" & vbNewLine & ex.Message)
             Return False
         End Try
     End Function
 
     Public Function DsRecorrerCodigo(ByVal codEmpresa As Long) As DataTable
-        Return Sentencia.ConsultaTabla("CODIGO", "SELECT CODFORMULA FROM FORMULACOSTO WHERE CODEMPRESA = @EMPRESA ORDER BY CODFORMULA", "@EMPRESA", codEmpresa)
+        Return Sentencia.Tabla("CODIGO", "SELECT CODFORMULA FROM FORMULACOSTO WHERE CODEMPRESA = @EMPRESA ORDER BY CODFORMULA", "@EMPRESA", codEmpresa)
     End Function
 
     ''' <summary>
     ''' The formulas of the branches that belong to the user's branch.
     ''' </summary>
     Public Function DsRecorrerCodigoSucursalPertenece(ByVal codEmpresa As Long, ByVal codSucursalPertenece As String) As DataTable
-        Return Sentencia.ConsultaTabla("CODIGO", "SELECT CODFORMULA FROM FORMULACOSTO WHERE CODEMPRESA = @EMPRESA " &
-                                       "AND CODSUCURSAL IN (SELECT CODSUCURSAL FROM SUCURSAL WHERE CODSUCURSALPERTENECE = @PERTENECE) ORDER BY CODFORMULA",
-                                       "@EMPRESA", codEmpresa, "@PERTENECE", Val(codSucursalPertenece))
+        Return Sentencia.Tabla("CODIGO", "SELECT CODFORMULA FROM FORMULACOSTO WHERE CODEMPRESA = @EMPRESA " &
+                               "AND CODSUCURSAL IN (SELECT CODSUCURSAL FROM SUCURSAL WHERE CODSUCURSALPERTENECE = @PERTENECE) ORDER BY CODFORMULA",
+                               "@EMPRESA", codEmpresa, "@PERTENECE", Val(codSucursalPertenece))
     End Function
 
     Public Function DsRecorrerDescripcion(ByVal codigo As Long) As DataTable
-        Return Sentencia.ConsultaTabla("DESCRIPCION", "SELECT F.CODFORMULA, F.CODSUCURSAL, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
+        Return Sentencia.Tabla("DESCRIPCION", "SELECT F.CODFORMULA, F.CODSUCURSAL, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
             "F.CODCOMPROBANTE, ISNULL(RTRIM(TC.NUMTIPOCOMPRO), '') AS NUMTIPOCOMPRO, ISNULL(RTRIM(TC.DESCOMPROBANTE), '') AS DESCOMPROBANTE, " &
             "RTRIM(F.NUMFORMULA) AS NUMFORMULA, CONVERT(VARCHAR(10), F.FECHAFORMULA, 103) AS FECHAFORMULA, " &
             "F.CODPRODUCTO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, " &
@@ -99,7 +96,7 @@ Public Class FormulaCosto
     End Function
 
     Public Function DsRecorrerDetalle(ByVal codigo As Long) As DataTable
-        Return Sentencia.ConsultaTabla("DETALLE", "SELECT D.CODPRODUCTO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, P.CODMONEDA, " &
+        Return Sentencia.Tabla("DETALLE", "SELECT D.CODPRODUCTO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, P.CODMONEDA, " &
             "D.CANTIDAD, D.COSTO, ISNULL(D.ULTIMOCOSTO, 0) AS ULTIMOCOSTO, ISNULL(D.COSTOPROMEDIO, 0) AS COSTOPROMEDIO " &
             "FROM FORMULACOSTODETALLE D INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE D.CODFORMULA = @CODIGO ORDER BY D.LINEANUMERO", "@CODIGO", codigo)
     End Function

@@ -1,12 +1,12 @@
 Namespace SentMarcas
 ''' <summary>
-''' The brands of the Marcas screen.
+''' The brands (MARCAS) of the Marcas screen.
 ''' </summary>
 Public Class Marcas
-    Inherits TablaMaestra
+    Inherits SentTablas.TablaDatos
 
     Public Sub New()
-        MyBase.New("MARCAS", "CODMARCAS", "NUMMARCAS", "DESMARCAS", "Marcas")
+        MyBase.New("MARCAS", "MARCAS", "Marcas")
     End Sub
 End Class
 End Namespace

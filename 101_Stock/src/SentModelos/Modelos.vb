@@ -1,12 +1,12 @@
 Namespace SentModelos
 ''' <summary>
-''' The models of the Modelos screen.
+''' The models (MODELOS) of the Modelos screen.
 ''' </summary>
 Public Class Modelos
-    Inherits TablaMaestra
+    Inherits SentTablas.TablaDatos
 
     Public Sub New()
-        MyBase.New("MODELOS", "CODMODELOS", "NUMMODELOS", "DESMODELOS", "Modelos")
+        MyBase.New("MODELOS", "MODELOS", "Modelos")
     End Sub
 End Class
 End Namespace

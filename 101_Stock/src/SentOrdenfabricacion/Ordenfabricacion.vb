@@ -21,14 +21,16 @@ Public Class Ordenfabricacion
     End Function
 
     Public Function Eliminar(ByVal codigo As Long, ByVal codEmpresa As Long, ByVal codUsuario As Long) As Boolean
-        Return Sentencia.Borrar("SELECT RTRIM(NUMORDENFABRICACION) AS NUMERO, RTRIM(MODELO) AS DESCRIPCION, @USUARIO AS CODUSUARIO, CODEMPRESA FROM ORDENFABRICACION WHERE CODORDENFABRICACION = @CODIGO",
-                                "DELETE FROM ORDENFABRICACIONDETALLE WHERE CODORDENFABRICACION = @CODIGO DELETE FROM ORDENFABRICACIONTELA WHERE CODORDENFABRICACION = @CODIGO " &
-                                "DELETE FROM ORDENFABRICACIONPROPUESTA WHERE CODORDENFABRICACION = @CODIGO DELETE FROM ORDENFABRICACION WHERE CODORDENFABRICACION = @CODIGO",
-                                "Orden de Fabricacion", "@CODIGO", codigo, "@USUARIO", codUsuario)
+        Return Sentencia.Grabar(Sub(t)
+                                    Dim orden As DataTable = t.Filas("SELECT RTRIM(NUMORDENFABRICACION) AS NUMERO, RTRIM(MODELO) AS MODELO FROM ORDENFABRICACION WHERE CODORDENFABRICACION = @CODIGO", "@CODIGO", codigo)
+                                    t.Ejecutar("DELETE FROM ORDENFABRICACIONDETALLE WHERE CODORDENFABRICACION = @CODIGO DELETE FROM ORDENFABRICACIONTELA WHERE CODORDENFABRICACION = @CODIGO " &
+                                               "DELETE FROM ORDENFABRICACIONPROPUESTA WHERE CODORDENFABRICACION = @CODIGO DELETE FROM ORDENFABRICACION WHERE CODORDENFABRICACION = @CODIGO", "@CODIGO", codigo)
+                                    t.Auditar("Orden de Fabricacion", orden.Rows(0)("NUMERO") & "", "Modelo = " & orden.Rows(0)("MODELO"), SentTablas.Consulta.ELIMINAR, codUsuario, codEmpresa)
+                                End Sub)
     End Function
 
     Public Function DsRecorrerCodigo(ByVal codEmpresa As Long) As DataTable
-        Return Sentencia.ConsultaTabla("CODIGO", "SELECT CODORDENFABRICACION FROM ORDENFABRICACION WHERE CODEMPRESA = @EMPRESA ORDER BY CODORDENFABRICACION", "@EMPRESA", codEmpresa)
+        Return Sentencia.Tabla("CODIGO", "SELECT CODORDENFABRICACION FROM ORDENFABRICACION WHERE CODEMPRESA = @EMPRESA ORDER BY CODORDENFABRICACION", "@EMPRESA", codEmpresa)
     End Function
 
     ''' <summary>
@@ -39,7 +41,7 @@ Public Class Ordenfabricacion
     End Function
 
     Public Function DsRecorrerDescripcion(ByVal codigo As Long) As DataTable
-        Return Sentencia.ConsultaTabla("DESCRIPCION", "SELECT O.CODORDENFABRICACION, RTRIM(O.NUMORDENFABRICACION) AS NUMORDENFABRICACION, CONVERT(VARCHAR(10), O.FECHA, 103) AS FECHA, " &
+        Return Sentencia.Tabla("DESCRIPCION", "SELECT O.CODORDENFABRICACION, RTRIM(O.NUMORDENFABRICACION) AS NUMORDENFABRICACION, CONVERT(VARCHAR(10), O.FECHA, 103) AS FECHA, " &
             "O.CODRUBRO, ISNULL(RTRIM(R.NUMRUBRO), '') AS NUMRUBRO, ISNULL(RTRIM(R.DESRUBRO), '') AS DESRUBRO, O.CODLINEA, ISNULL(RTRIM(L.NUMLINEA), '') AS NUMLINEA, " &
             "ISNULL(RTRIM(L.DESLINEA), '') AS DESLINEA, RTRIM(O.MODELO) AS MODELO, O.CANTIDADSOLICITADA, ISNULL(RTRIM(O.OBSERVACION), '') AS OBSERVACION, " &
             "ISNULL(RTRIM(U.DESUSUARIO), '') AS USUARIO FROM ORDENFABRICACION O LEFT JOIN RUBRO R ON R.CODRUBRO = O.CODRUBRO LEFT JOIN LINEA L ON L.CODLINEA = O.CODLINEA " &
@@ -52,7 +54,7 @@ Public Class Ordenfabricacion
 
     ''' <summary>
     ''' Adds the order (codigo 0) or changes it, with the lines that escribir writes, in one
-    ''' transaction with its audit row: the order's code, or 0 on a failure, which is shown. The user
+    ''' transaction with its audit row: the order's code, or 0 on a failure. The user
     ''' is not given, so the audit row goes under user 0.
     ''' </summary>
     Friend Function Grabar(ByVal codigo As Long, ByVal fecha As String, ByVal codRubro As Object, ByVal codLinea As Object, ByVal modelo As String, ByVal cantidad As String,
@@ -73,12 +75,11 @@ Public Class Ordenfabricacion
                 End If
                 escribir(t, codigo)
                 t.Auditar("Orden de Fabricacion", numero, "Modelo = " & modelo & " Cantidad = " & cantidad & " Fecha = " & fecha,
-                          If(nuevo, Sentencia.Accion.Insertar, Sentencia.Accion.Modificar), 0, codEmpresa)
+                          If(nuevo, SentTablas.Consulta.INSERTAR, SentTablas.Consulta.MODIFICAR), 0, codEmpresa)
                 t.Confirmar()
             End Using
             Return codigo
         Catch ex As Exception
-            MsgBox("Error" & vbNewLine & ex.Message)
             Return 0
         End Try
     End Function

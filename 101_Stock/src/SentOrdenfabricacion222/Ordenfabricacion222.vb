@@ -51,7 +51,7 @@ Public Class Ordenfabricacion222
         For i As Integer = 1 To 15
             tallas &= ", ISNULL(RTRIM(TALLE" & i & "), '') AS TALLE" & i
         Next
-        Return Sentencia.ConsultaTabla("DetcurvaTalle", "SELECT 1 AS Lin" & tallas & " FROM CURVA_TALLE WHERE CODCURVATALLE = @CURVA", "@CURVA", Val(codCurvaTalle & ""))
+        Return Sentencia.Tabla("DetcurvaTalle", "SELECT 1 AS Lin" & tallas & " FROM CURVA_TALLE WHERE CODCURVATALLE = @CURVA", "@CURVA", Val(codCurvaTalle & ""))
     End Function
 
     ''' <summary>
@@ -59,9 +59,9 @@ Public Class Ordenfabricacion222
     ''' average costs of its fabric (COSTOULTIMO, COSTOPROMEDIO; 0 without fabric).
     ''' </summary>
     Public Function DsRecorrerDetalle(ByVal codigo As Long) As DataTable
-        Return Sentencia.ConsultaTabla("DETALLE", "SELECT P.TIPO, P.LINEANUMERO, P.CODTELA, RTRIM(P.COLOR) AS COLOR, P.CANTIDAD AS CANTIDADAJUSTE, " &
-                                       "ISNULL(PR.ULTIMOCOSTO, 0) AS COSTOULTIMO, ISNULL(PR.COSTOPP, 0) AS COSTOPROMEDIO FROM ORDENFABRICACIONPROPUESTA P " &
-                                       "LEFT JOIN PRODUCTOS PR ON PR.CODPRODUCTO = P.CODTELA WHERE P.CODORDENFABRICACION = @CODIGO ORDER BY P.TIPO, P.LINEANUMERO", "@CODIGO", codigo)
+        Return Sentencia.Tabla("DETALLE", "SELECT P.TIPO, P.LINEANUMERO, P.CODTELA, RTRIM(P.COLOR) AS COLOR, P.CANTIDAD AS CANTIDADAJUSTE, " &
+                               "ISNULL(PR.ULTIMOCOSTO, 0) AS COSTOULTIMO, ISNULL(PR.COSTOPP, 0) AS COSTOPROMEDIO FROM ORDENFABRICACIONPROPUESTA P " &
+                               "LEFT JOIN PRODUCTOS PR ON PR.CODPRODUCTO = P.CODTELA WHERE P.CODORDENFABRICACION = @CODIGO ORDER BY P.TIPO, P.LINEANUMERO", "@CODIGO", codigo)
     End Function
 
     Private Sub Propuesta(ByVal t As Sentencia, ByVal codigo As Long, ByVal tipo As String, ByVal grilla As DataTable)

@@ -1,12 +1,12 @@
 Namespace SentProcedencia
 ''' <summary>
-''' The origins of the Procedencia screen.
+''' The origins (PROCEDENCIA) of the Procedencia screen.
 ''' </summary>
 Public Class Procedencia
-    Inherits TablaMaestra
+    Inherits SentTablas.TablaDatos
 
     Public Sub New()
-        MyBase.New("PROCEDENCIA", "CODPROCEDENCIA", "NUMPROCEDENCIA", "DESPROCEDENCIA", "Procedencia")
+        MyBase.New("PROCEDENCIA", "PROCEDENCIA", "Procedencia")
     End Sub
 End Class
 End Namespace

@@ -11,7 +11,7 @@ Partial Public Class Producto
     ''' The branches that have racks (CODSUCURSAL).
     ''' </summary>
     Public Function DsRecorrerCodigoUbi(ByVal codEmpresa As Long) As DataTable
-        Return Sentencia.ConsultaTabla("CODIGO", "SELECT DISTINCT CODSUCURSAL FROM UBICACIONESTADO WHERE CODEMPRESA = @EMPRESA ORDER BY CODSUCURSAL", "@EMPRESA", codEmpresa)
+        Return Sentencia.Tabla("CODIGO", "SELECT DISTINCT CODSUCURSAL FROM UBICACIONESTADO WHERE CODEMPRESA = @EMPRESA ORDER BY CODSUCURSAL", "@EMPRESA", codEmpresa)
     End Function
 
     ''' <summary>
@@ -22,8 +22,8 @@ Partial Public Class Producto
     End Function
 
     Public Function DsRecorrerDescripcionUbi(ByVal codSucursal As Long, ByVal codEmpresa As Long) As DataTable
-        Return Sentencia.ConsultaTabla("DESCRIPCION", "SELECT CODSUCURSAL, RTRIM(NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(DESSUCURSAL) AS DESSUCURSAL FROM SUCURSAL " &
-                                       "WHERE CODSUCURSAL = @SUCURSAL AND CODEMPRESA = @EMPRESA", "@SUCURSAL", codSucursal, "@EMPRESA", codEmpresa)
+        Return Sentencia.Tabla("DESCRIPCION", "SELECT CODSUCURSAL, RTRIM(NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(DESSUCURSAL) AS DESSUCURSAL FROM SUCURSAL " &
+                               "WHERE CODSUCURSAL = @SUCURSAL AND CODEMPRESA = @EMPRESA", "@SUCURSAL", codSucursal, "@EMPRESA", codEmpresa)
     End Function
 
     ''' <summary>
@@ -46,8 +46,8 @@ Partial Public Class Producto
     ''' </summary>
     Public Function ExisteDetalleUbicacion(ByVal zona As String, ByVal linea As String, ByVal modulo As String, ByVal nivel As String, ByVal lugar As String,
                                            ByVal codSucursal As Object, ByVal codEmpresa As Long) As Boolean
-        Return CInt(Sentencia.Valor("SELECT COUNT(*) FROM UBICACIONESTADO WHERE " & Lugar_ & " AND CODEMPRESA = @EMPRESA",
-                                    Sitio(zona, linea, modulo, nivel, lugar, codSucursal, "@EMPRESA", codEmpresa))) > 0
+        Return CInt(SentTablas.Consulta.Valor("SELECT COUNT(*) FROM UBICACIONESTADO WHERE " & Lugar_ & " AND CODEMPRESA = @EMPRESA",
+                                              Sitio(zona, linea, modulo, nivel, lugar, codSucursal, "@EMPRESA", codEmpresa))) > 0
     End Function
 
     Public Function InsertarUbicacion(ByVal zona As String, ByVal linea As String, ByVal modulo As String, ByVal nivel As String, ByVal lugar As String, ByVal estado As Integer,
@@ -55,12 +55,11 @@ Partial Public Class Producto
         Try
             Using t As New Sentencia
                 NuevoRack(t, zona, linea, modulo, nivel, lugar, estado, codSucursal, codUsuario, codEmpresa)
-                t.Auditar("Ubicacion", Descripcion(zona, linea, modulo, nivel, lugar), "Sucursal = " & codSucursal, Sentencia.Accion.Insertar, codUsuario, codEmpresa)
+                t.Auditar("Ubicacion", Descripcion(zona, linea, modulo, nivel, lugar), "Sucursal = " & codSucursal, SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa)
                 t.Confirmar()
             End Using
             Return True
         Catch ex As Exception
-            MsgBox("Error" & vbNewLine & ex.Message)
             Return False
         End Try
     End Function
@@ -71,9 +70,9 @@ Partial Public Class Producto
     ''' </summary>
     Public Function EliminarUbicacion(ByVal zona As String, ByVal linea As String, ByVal modulo As String, ByVal nivel As String, ByVal lugar As String, ByVal codUbicacion As Object,
                                       ByVal codSucursal As Object, ByVal codUsuario As Long, ByVal codEmpresa As Long) As Boolean
-        Return Sentencia.Grabar("DELETE FROM UBICACIONPRODUCTO WHERE CODUBICACION = @UBICACION DELETE FROM UBICACIONESTADO WHERE CODUBICACION = @UBICACION",
-                                "Ubicacion", Descripcion(zona, linea, modulo, nivel, lugar), "Sucursal = " & codSucursal, Sentencia.Accion.Eliminar, codUsuario, codEmpresa,
-                                "@UBICACION", Val(codUbicacion & ""))
+        Return SentTablas.Consulta.Grabar("Ubicacion", Descripcion(zona, linea, modulo, nivel, lugar), "Sucursal = " & codSucursal, SentTablas.Consulta.ELIMINAR, codUsuario, codEmpresa,
+                                          "DELETE FROM UBICACIONPRODUCTO WHERE CODUBICACION = @UBICACION DELETE FROM UBICACIONESTADO WHERE CODUBICACION = @UBICACION",
+                                          "@UBICACION", Val(codUbicacion & ""))
     End Function
 
     ''' <summary>
@@ -85,12 +84,11 @@ Partial Public Class Producto
             Using t As New Sentencia
                 Dim codigo As Long = NuevoRack(t, zona, linea, modulo, nivel, lugar, estado, codSucursal, codUsuario, codEmpresa)
                 Ocupar(t, codigo, zona, linea, modulo, nivel, lugar, codProducto, codSucursal, codUsuario, codEmpresa)
-                t.Auditar("Ubicacion de Producto", Descripcion(zona, linea, modulo, nivel, lugar), "Producto = " & codProducto, Sentencia.Accion.Insertar, codUsuario, codEmpresa)
+                t.Auditar("Ubicacion de Producto", Descripcion(zona, linea, modulo, nivel, lugar), "Producto = " & codProducto, SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa)
                 t.Confirmar()
             End Using
             Return True
         Catch ex As Exception
-            MsgBox("Error" & vbNewLine & ex.Message)
             Return False
         End Try
     End Function
@@ -105,12 +103,11 @@ Partial Public Class Producto
                 Dim codigo As Object = t.Escalar("SELECT CODUBICACION FROM UBICACIONESTADO WHERE " & Lugar_, Sitio(zona, linea, modulo, nivel, lugar, codSucursal))
                 If codigo Is Nothing Then Return False
                 Ocupar(t, CLng(codigo), zona, linea, modulo, nivel, lugar, codProducto, codSucursal, codUsuario, codEmpresa)
-                t.Auditar("Ubicacion de Producto", Descripcion(zona, linea, modulo, nivel, lugar), "Producto = " & codProducto, Sentencia.Accion.Modificar, codUsuario, codEmpresa)
+                t.Auditar("Ubicacion de Producto", Descripcion(zona, linea, modulo, nivel, lugar), "Producto = " & codProducto, SentTablas.Consulta.MODIFICAR, codUsuario, codEmpresa)
                 t.Confirmar()
             End Using
             Return True
         Catch ex As Exception
-            MsgBox("Error" & vbNewLine & ex.Message)
             Return False
         End Try
     End Function
@@ -120,20 +117,20 @@ Partial Public Class Producto
     ''' </summary>
     Public Function EliminarUbicacionProducto(ByVal zona As String, ByVal linea As String, ByVal modulo As String, ByVal nivel As String, ByVal lugar As String, ByVal codProducto As Object,
                                               ByVal codUbicacion As Object, ByVal codSucursal As Object, ByVal codUsuario As Long, ByVal codEmpresa As Long) As Boolean
-        Return Sentencia.Grabar("DELETE FROM UBICACIONPRODUCTO WHERE CODUBICACION = @UBICACION UPDATE UBICACIONESTADO SET ESTADO = 0, FECGRA = GETDATE() WHERE CODUBICACION = @UBICACION",
-                                "Ubicacion de Producto", Descripcion(zona, linea, modulo, nivel, lugar), "Producto = " & codProducto, Sentencia.Accion.Eliminar, codUsuario, codEmpresa,
-                                "@UBICACION", Val(codUbicacion & ""))
+        Return SentTablas.Consulta.Grabar("Ubicacion de Producto", Descripcion(zona, linea, modulo, nivel, lugar), "Producto = " & codProducto, SentTablas.Consulta.ELIMINAR, codUsuario, codEmpresa,
+                                          "DELETE FROM UBICACIONPRODUCTO WHERE CODUBICACION = @UBICACION UPDATE UBICACIONESTADO SET ESTADO = 0, FECGRA = GETDATE() WHERE CODUBICACION = @UBICACION",
+                                          "@UBICACION", Val(codUbicacion & ""))
     End Function
 
     Private Const Lugar_ As String = "CODSUCURSAL = @SUCURSAL AND ZONA = @ZONA AND LINEA = @LINEA AND MODULO = @MODULO AND NIVEL = @NIVEL AND LUGAR = @LUGAR"
 
     Private Function Racks(ByVal codSucursal As Long, ByVal codEmpresa As Long, ByVal ocupado As String) As DataTable
-        Return Sentencia.ConsultaTabla("RESULTADO", "SELECT UE.CODUBICACION, UE.CODSUCURSAL, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, ISNULL(RTRIM(P.CODIGOBARRA), '') AS CODIGOBARRA, " &
-                                       "ISNULL(RTRIM(P.DESPRODUCTO), '') AS DESPRODUCTO, RTRIM(UE.ZONA) AS ZONA, RTRIM(UE.LINEA) AS LINEA, RTRIM(UE.MODULO) AS MODULO, RTRIM(UE.NIVEL) AS NIVEL, " &
-                                       "RTRIM(UE.LUGAR) AS LUGAR" & ocupado & " FROM UBICACIONESTADO UE INNER JOIN SUCURSAL S ON S.CODSUCURSAL = UE.CODSUCURSAL " &
-                                       "LEFT JOIN UBICACIONPRODUCTO UP ON UP.CODUBICACION = UE.CODUBICACION LEFT JOIN PRODUCTOS P ON P.CODPRODUCTO = UP.CODPRODUCTO " &
-                                       "WHERE UE.CODSUCURSAL = @SUCURSAL AND UE.CODEMPRESA = @EMPRESA ORDER BY UE.ZONA, UE.LINEA, UE.MODULO, UE.NIVEL, UE.LUGAR",
-                                       "@SUCURSAL", codSucursal, "@EMPRESA", codEmpresa)
+        Return Sentencia.Tabla("RESULTADO", "SELECT UE.CODUBICACION, UE.CODSUCURSAL, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, ISNULL(RTRIM(P.CODIGOBARRA), '') AS CODIGOBARRA, " &
+                               "ISNULL(RTRIM(P.DESPRODUCTO), '') AS DESPRODUCTO, RTRIM(UE.ZONA) AS ZONA, RTRIM(UE.LINEA) AS LINEA, RTRIM(UE.MODULO) AS MODULO, RTRIM(UE.NIVEL) AS NIVEL, " &
+                               "RTRIM(UE.LUGAR) AS LUGAR" & ocupado & " FROM UBICACIONESTADO UE INNER JOIN SUCURSAL S ON S.CODSUCURSAL = UE.CODSUCURSAL " &
+                               "LEFT JOIN UBICACIONPRODUCTO UP ON UP.CODUBICACION = UE.CODUBICACION LEFT JOIN PRODUCTOS P ON P.CODPRODUCTO = UP.CODPRODUCTO " &
+                               "WHERE UE.CODSUCURSAL = @SUCURSAL AND UE.CODEMPRESA = @EMPRESA ORDER BY UE.ZONA, UE.LINEA, UE.MODULO, UE.NIVEL, UE.LUGAR",
+                               "@SUCURSAL", codSucursal, "@EMPRESA", codEmpresa)
     End Function
 
     Private Function NuevoRack(ByVal t As Sentencia, ByVal zona As String, ByVal linea As String, ByVal modulo As String, ByVal nivel As String, ByVal lugar As String, ByVal estado As Integer,

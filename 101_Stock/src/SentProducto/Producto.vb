@@ -23,7 +23,7 @@ Partial Public Class Producto
     ''' rounded to the decimals given, and its stock in the branch (EXISTENCIA) when one is given.
     ''' </summary>
     Public Overloads Function DsRecorrerDescripcion(ByVal codigo As Long, ByVal decimales As Integer, ByVal codEmpresa As Long, Optional ByVal opcion As Integer = 0, Optional ByVal codSucursal As Long = 0) As DataSet
-        Return Sentencia.Consulta("SELECT P.CODPRODUCTO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, ISNULL(RTRIM(P.CODIGOORIGINAL), '') AS CODIGOORIGINAL, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, " &
+        Return SentTablas.Consulta.Datos("SELECT P.CODPRODUCTO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, ISNULL(RTRIM(P.CODIGOORIGINAL), '') AS CODIGOORIGINAL, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, " &
             "P.CODFAMILIA, ISNULL(RTRIM(F.NUMFAMILIA), '') AS NUMFAMILIA, ISNULL(RTRIM(F.DESFAMILIA), '') AS DESFAMILIA, P.CODLINEA, ISNULL(RTRIM(L.NUMLINEA), '') AS NUMLINEA, ISNULL(RTRIM(L.DESLINEA), '') AS DESLINEA, " &
             "P.CODRUBRO, ISNULL(RTRIM(R.NUMRUBRO), '') AS NUMRUBRO, ISNULL(RTRIM(R.DESRUBRO), '') AS DESRUBRO, P.CODIVA, ISNULL(RTRIM(I.NUMIVA), '') AS NUMIVA, ISNULL(RTRIM(I.DESIVA), '') AS DESIVA, " &
             "P.CODMEDIDA, ISNULL(RTRIM(UM.NUMMEDIDA), '') AS NUMMEDIDA, ISNULL(RTRIM(UM.DESMEDIDA), '') AS DESMEDIDA, P.CODMONEDA, ISNULL(RTRIM(M.NUMMONEDA), '') AS NUMMONEDA, ISNULL(RTRIM(M.DESMONEDA), '') AS DESMONEDA, " &
@@ -75,7 +75,6 @@ Partial Public Class Producto
             Alta(valores, codUsuario, codEmpresa)
             Return True
         Catch ex As Exception
-            MsgBox("Error" & vbNewLine & ex.Message)
             Return False
         End Try
     End Function
@@ -119,15 +118,15 @@ Partial Public Class Producto
     End Function
 
     Public Function ModificaCODIGOORIGINAL(ByVal codigo As Long, ByVal codigoOriginal As String, ByVal codEmpresa As Long) As Boolean
-        Return Sentencia.Grabar("UPDATE PRODUCTOS SET CODIGOORIGINAL = @ORIGINAL, FECGRA = GETDATE() WHERE CODPRODUCTO = @CODIGO AND CODEMPRESA = @EMPRESA",
-                                "Producto", CStr(codigo), "Codigo Original = " & codigoOriginal, Sentencia.Accion.Modificar, 0, codEmpresa,
-                                "@ORIGINAL", codigoOriginal & "", "@CODIGO", codigo, "@EMPRESA", codEmpresa)
+        Return SentTablas.Consulta.Grabar("Producto", CStr(codigo), "Codigo Original = " & codigoOriginal, SentTablas.Consulta.MODIFICAR, 0, codEmpresa,
+                                          "UPDATE PRODUCTOS SET CODIGOORIGINAL = @ORIGINAL, FECGRA = GETDATE() WHERE CODPRODUCTO = @CODIGO AND CODEMPRESA = @EMPRESA",
+                                          "@ORIGINAL", codigoOriginal & "", "@CODIGO", codigo, "@EMPRESA", codEmpresa)
     End Function
 
     ''' <summary>
     ''' The products' minimum stock becomes what was sold of each in the period before the date
     ''' (the interval in days when unidad is 0, in months when 1), for the product given or, with
-    ''' none, for every product of the company: 0 when done, 1 on a failure, which is shown.
+    ''' none, for every product of the company: 0 when done, 1 on a failure.
     ''' </summary>
     Public Function ModificarStockMinimo(ByVal codProducto As Object, ByVal unidad As Object, ByVal intervalo As String, ByVal fecha As String, ByVal codUsuario As Long, ByVal codEmpresa As Long) As Long
         Try
@@ -135,12 +134,11 @@ Partial Public Class Producto
                 t.Ejecutar("UPDATE PRODUCTOS SET STOCKMINIMO = ISNULL((" & Vendido("PRODUCTOS.CODPRODUCTO") & "), 0), FECGRA = GETDATE() " &
                            "WHERE CODEMPRESA = @EMPRESA AND (@PRODUCTO = 0 OR CODPRODUCTO = @PRODUCTO)", Periodo(codProducto, unidad, intervalo, fecha, codEmpresa))
                 t.Auditar("Stock Minimo", CStr(Val(codProducto & "")), "Ventas de " & intervalo & If(Val(unidad & "") = 0, " dias", " meses") & " hasta " & fecha,
-                          Sentencia.Accion.Modificar, codUsuario, codEmpresa)
+                          SentTablas.Consulta.MODIFICAR, codUsuario, codEmpresa)
                 t.Confirmar()
             End Using
             Return 0
         Catch ex As Exception
-            MsgBox("Error" & vbNewLine & ex.Message)
             Return 1
         End Try
     End Function
@@ -149,18 +147,18 @@ Partial Public Class Producto
     ''' What ModificarStockMinimo would set: each product with its minimum stock now and the new one.
     ''' </summary>
     Public Function VerificacionPreviaStockMinimo(ByVal codEmpresa As Long, ByVal codProducto As Object, ByVal unidad As Object, ByVal intervalo As String, ByVal fecha As String) As DataTable
-        Return Sentencia.ConsultaTabla("RESULTADO", "SELECT P.CODPRODUCTO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, ISNULL(P.STOCKMINIMO, 0) AS STOCKMINIMO, " &
-                                       "ISNULL((" & Vendido("P.CODPRODUCTO") & "), 0) AS NUEVOSTOCKMINIMO FROM PRODUCTOS P " &
-                                       "WHERE P.CODEMPRESA = @EMPRESA AND (@PRODUCTO = 0 OR P.CODPRODUCTO = @PRODUCTO) ORDER BY P.CODIGOBARRA", Periodo(codProducto, unidad, intervalo, fecha, codEmpresa))
+        Return Sentencia.Tabla("RESULTADO", "SELECT P.CODPRODUCTO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, ISNULL(P.STOCKMINIMO, 0) AS STOCKMINIMO, " &
+                               "ISNULL((" & Vendido("P.CODPRODUCTO") & "), 0) AS NUEVOSTOCKMINIMO FROM PRODUCTOS P " &
+                               "WHERE P.CODEMPRESA = @EMPRESA AND (@PRODUCTO = 0 OR P.CODPRODUCTO = @PRODUCTO) ORDER BY P.CODIGOBARRA", Periodo(codProducto, unidad, intervalo, fecha, codEmpresa))
     End Function
 
     ''' <summary>
     ''' The stock of the product in each branch of the company (DESSUCURSAL, CANTIDAD).
     ''' </summary>
     Public Function existenciasVencimientos(ByVal codProducto As Object, ByVal codEmpresa As Long) As DataSet
-        Return Sentencia.Consulta("SELECT S.CODSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(PS.CANTIDAD, 0) AS CANTIDAD FROM PRODUCTOSUCURSAL PS " &
-                                  "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PS.CODSUCURSAL WHERE PS.CODPRODUCTO = @PRODUCTO AND S.CODEMPRESA = @EMPRESA ORDER BY S.NUMSUCURSAL",
-                                  "@PRODUCTO", Val(codProducto & ""), "@EMPRESA", codEmpresa)
+        Return SentTablas.Consulta.Datos("SELECT S.CODSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(PS.CANTIDAD, 0) AS CANTIDAD FROM PRODUCTOSUCURSAL PS " &
+                                         "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PS.CODSUCURSAL WHERE PS.CODPRODUCTO = @PRODUCTO AND S.CODEMPRESA = @EMPRESA ORDER BY S.NUMSUCURSAL",
+                                         "@PRODUCTO", Val(codProducto & ""), "@EMPRESA", codEmpresa)
     End Function
 
     ''' <summary>
@@ -176,7 +174,7 @@ Partial Public Class Producto
         Dim anterior As Date = desde.AddDays(-(Today - desde).Days - 1)
         Dim ventas As String = "ISNULL((SELECT SUM(VD.CANTIDADVENTA) FROM VENTASDETALLE VD INNER JOIN VENTAS V ON V.CODVENTA = VD.CODVENTA WHERE VD.CODPRODUCTO = P.CODPRODUCTO " &
                                "AND V.CODSUCURSAL = @SUCURSAL AND V.ESTADO <> 5 AND V.FECHAVENTA >= {0} AND V.FECHAVENTA < {1}), 0)"
-        Return Sentencia.ConsultaTabla("detProdSugeridoCompras", "SELECT * FROM (SELECT CAST(P.CODPRODUCTO AS VARCHAR(20)) AS CodProdcuto, RTRIM(P.CODIGOBARRA) AS CodigoBarra, " &
+        Return Sentencia.Tabla("detProdSugeridoCompras", "SELECT * FROM (SELECT CAST(P.CODPRODUCTO AS VARCHAR(20)) AS CodProdcuto, RTRIM(P.CODIGOBARRA) AS CodigoBarra, " &
             "RTRIM(P.DESPRODUCTO) AS DesProducto, ISNULL(PS.CANTIDAD, 0) AS Stock, " & String.Format(ventas, "@DESDE", "@MANANA") & " AS CantVentaActual, " &
             String.Format(ventas, "@ANTERIOR", "@DESDE") & " AS CantVentaAnterior, " &
             "CASE WHEN " & String.Format(ventas, "@DESDE", "@MANANA") & " > ISNULL(PS.CANTIDAD, 0) THEN " & String.Format(ventas, "@DESDE", "@MANANA") & " - ISNULL(PS.CANTIDAD, 0) ELSE 0 END AS CantidadSugerido, " &
@@ -191,16 +189,16 @@ Partial Public Class Producto
     ''' through PL, PL1 and PL2 (PLANCUENTAS).
     ''' </summary>
     Public Function DsRecorrerTabla(ByVal campos As String) As DataTable
-        Return Sentencia.ConsultaTabla("PRODUCTOS", "SELECT " & campos & " FROM PRODUCTOS P LEFT JOIN PLANCUENTAS PL ON PL.CODPLANCUENTA = P.CUENTAMERCADERIA " &
-                                       "LEFT JOIN PLANCUENTAS PL1 ON PL1.CODPLANCUENTA = P.CUENTACOSTO LEFT JOIN PLANCUENTAS PL2 ON PL2.CODPLANCUENTA = P.CUENTAVENTA ORDER BY P.CODPRODUCTO")
+        Return Sentencia.Tabla("PRODUCTOS", "SELECT " & campos & " FROM PRODUCTOS P LEFT JOIN PLANCUENTAS PL ON PL.CODPLANCUENTA = P.CUENTAMERCADERIA " &
+                               "LEFT JOIN PLANCUENTAS PL1 ON PL1.CODPLANCUENTA = P.CUENTACOSTO LEFT JOIN PLANCUENTAS PL2 ON PL2.CODPLANCUENTA = P.CUENTAVENTA ORDER BY P.CODPRODUCTO")
     End Function
 
     ''' <summary>
     ''' The active products that match the screen's condition, to choose which to purge (DEPURAR 0).
     ''' </summary>
     Public Function DsRecorrerDepurar(ByVal condicion As String, ByVal orden As String, ByVal codEmpresa As Long) As DataTable
-        Return Sentencia.ConsultaTabla("DESCRIPCION", "SELECT CODPRODUCTO, RTRIM(CODIGOBARRA) AS CODIGOBARRA, RTRIM(DESPRODUCTO) AS DESPRODUCTO, 0 AS DEPURAR FROM PRODUCTOS " &
-                                       "WHERE ISNULL(PRODUCTOACTIVO, 1) = 1 AND " & condicion & " " & orden)
+        Return Sentencia.Tabla("DESCRIPCION", "SELECT CODPRODUCTO, RTRIM(CODIGOBARRA) AS CODIGOBARRA, RTRIM(DESPRODUCTO) AS DESPRODUCTO, 0 AS DEPURAR FROM PRODUCTOS " &
+                               "WHERE ISNULL(PRODUCTOACTIVO, 1) = 1 AND " & condicion & " " & orden)
     End Function
 
     ''' <summary>
@@ -214,14 +212,13 @@ Partial Public Class Producto
             marcas.Add("@P" & marcas.Count)
             valores.AddRange({marcas.Last, Val(codigo)})
         Next
-        Return Sentencia.Grabar("UPDATE PRODUCTOS SET PRODUCTOACTIVO = 0, FECGRA = GETDATE() WHERE CODPRODUCTO IN (" & String.Join(", ", marcas) & ")",
-                                "Producto", codigos, "Depuracion de productos", Sentencia.Accion.Modificar, 0, 0, valores.ToArray())
+        Return SentTablas.Consulta.Grabar("Producto", codigos, "Depuracion de productos", SentTablas.Consulta.MODIFICAR, 0, 0,
+                                          "UPDATE PRODUCTOS SET PRODUCTOACTIVO = 0, FECGRA = GETDATE() WHERE CODPRODUCTO IN (" & String.Join(", ", marcas) & ")", valores.ToArray())
     End Function
 
     ''' <summary>
     ''' Adds the missing stock rows of the company's products in the branch (every branch when 0),
-    ''' empty and inventoried on the date given: how many were added, or 10 on a failure, which is
-    ''' shown.
+    ''' empty and inventoried on the date given: how many were added, or 10 on a failure.
     ''' </summary>
     Public Function GeneracionCodigo(ByVal fecha As String, ByVal codSucursal As Object, ByVal codEmpresa As Long) As Long
         Try
@@ -235,7 +232,6 @@ Partial Public Class Producto
                 Return agregados
             End Using
         Catch ex As Exception
-            MsgBox("Error" & vbNewLine & ex.Message)
             Return 10
         End Try
     End Function
@@ -283,10 +279,10 @@ Partial Public Class Producto
     End Function
 
     Private Function Precios(ByVal codEmpresa As Long, ByVal condiciones As String, ByVal codTipoCliente As Object) As DataTable
-        Return Sentencia.ConsultaTabla("PRECIOS", "SELECT RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, ISNULL(P.PESABLE, 0) AS PESABLE, MAX(PR.PRECIOVENTA) AS PRECIOVENTA " &
-                                       "FROM PRODUCTOS P INNER JOIN PRECIO PR ON PR.CODPRODUCTO = P.CODPRODUCTO LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = PR.CODSUCURSAL " &
-                                       "WHERE P.CODEMPRESA = @EMPRESA AND (@TIPOCLIENTE = 0 OR PR.CODTIPOCLIENTE = @TIPOCLIENTE) " & condiciones &
-                                       " GROUP BY P.CODIGOBARRA, P.DESPRODUCTO, P.PESABLE ORDER BY P.DESPRODUCTO", "@EMPRESA", codEmpresa, "@TIPOCLIENTE", Val(codTipoCliente & ""))
+        Return Sentencia.Tabla("PRECIOS", "SELECT RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, ISNULL(P.PESABLE, 0) AS PESABLE, MAX(PR.PRECIOVENTA) AS PRECIOVENTA " &
+                               "FROM PRODUCTOS P INNER JOIN PRECIO PR ON PR.CODPRODUCTO = P.CODPRODUCTO LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = PR.CODSUCURSAL " &
+                               "WHERE P.CODEMPRESA = @EMPRESA AND (@TIPOCLIENTE = 0 OR PR.CODTIPOCLIENTE = @TIPOCLIENTE) " & condiciones &
+                               " GROUP BY P.CODIGOBARRA, P.DESPRODUCTO, P.PESABLE ORDER BY P.DESPRODUCTO", "@EMPRESA", codEmpresa, "@TIPOCLIENTE", Val(codTipoCliente & ""))
     End Function
 
     Private Function Escribir(ByVal carpeta As String, ByVal nombre As String, ByVal texto As String) As Boolean
@@ -294,7 +290,6 @@ Partial Public Class Producto
             IO.File.WriteAllText(IO.Path.Combine(carpeta, nombre), texto)
             Return True
         Catch ex As Exception
-            MsgBox("Error" & vbNewLine & ex.Message)
             Return False
         End Try
     End Function
@@ -313,7 +308,7 @@ Partial Public Class Producto
                        "INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODUSUARIO, FECGRA, " & String.Join(", ", valores.Keys) & ") " &
                        "VALUES (@CODIGO, @EMPRESA, @USUARIO, GETDATE(), @" & String.Join(", @", valores.Keys) & ")", parametros.ToArray())
             t.Auditar("Producto", "Codigo de Barra = " & valores("CODIGOBARRA") & " Codigo Original = " & valores("CODIGOORIGINAL"), "Descripcion = " & valores("DESPRODUCTO"),
-                      Sentencia.Accion.Insertar, codUsuario, codEmpresa)
+                      SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa)
             t.Confirmar()
         End Using
     End Sub

@@ -10,8 +10,8 @@ Public Class Productosucursal
     ''' when there is none. The names come from the caller's code, the values go as parameters.
     ''' </summary>
     Public Function GET_COD(ByVal campo As String, ByVal tabla As String, ByVal campoBuscado As String, ByVal valor As String, ByVal codSucursal As String) As Long
-        Dim resultado As Object = Sentencia.Valor("SELECT " & campo & " FROM " & tabla & " WHERE " & campoBuscado & " = @VALOR AND CODSUCURSAL = @SUCURSAL",
-                                                  "@VALOR", Val(valor), "@SUCURSAL", Val(codSucursal))
+        Dim resultado As Object = SentTablas.Consulta.Valor("SELECT " & campo & " FROM " & tabla & " WHERE " & campoBuscado & " = @VALOR AND CODSUCURSAL = @SUCURSAL",
+                                                            "@VALOR", Val(valor), "@SUCURSAL", Val(codSucursal))
         If resultado Is Nothing OrElse IsDBNull(resultado) Then Return 0
         Return CLng(resultado)
     End Function
@@ -23,18 +23,18 @@ Public Class Productosucursal
     Public Function Insertar(ByVal codProducto As String, ByVal codSucursal As String, ByVal ubicacion As String, ByVal stockMinimo As String, ByVal cantidadLimite As String, ByVal codSucLote As String,
                              ByVal ultimoInventario As String, ByVal stockInicial As String, ByVal fechaGrabacion As String, ByVal costo As String, ByVal cantidad As String,
                              ByVal codUsuario As Long, ByVal codEmpresa As Long) As Boolean
-        Return Sentencia.Grabar("INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, UBICACION, STOCKMINIMO, CANTIDADLIMITE, CODSUCLOTE, ULTIMOINVENTARIO, STOCKINICIAL, FECGRA, COSTOPPALCIERRE, CANTIDAD) " &
-                                "VALUES (@PRODUCTO, @SUCURSAL, @UBICACION, @STOCKMINIMO, @CANTIDADLIMITE, @LOTE, @INVENTARIO, ISNULL(@STOCKINICIAL, @CANTIDAD), @FECGRA, @COSTO, @CANTIDAD)",
-                                "Producto Sucursal", codProducto, codSucursal, Sentencia.Accion.Insertar, codUsuario, codEmpresa,
-                                "@PRODUCTO", Val(codProducto), "@SUCURSAL", Val(codSucursal), "@UBICACION", Texto(ubicacion), "@STOCKMINIMO", Numero(stockMinimo),
-                                "@CANTIDADLIMITE", Numero(cantidadLimite), "@LOTE", Numero(codSucLote), "@INVENTARIO", Fecha(ultimoInventario), "@STOCKINICIAL", Numero(stockInicial),
-                                "@FECGRA", Fecha(fechaGrabacion), "@COSTO", Numero(costo), "@CANTIDAD", Val(cantidad))
+        Return SentTablas.Consulta.Grabar("Producto Sucursal", codProducto, codSucursal, SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa,
+                                          "INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, UBICACION, STOCKMINIMO, CANTIDADLIMITE, CODSUCLOTE, ULTIMOINVENTARIO, STOCKINICIAL, FECGRA, COSTOPPALCIERRE, CANTIDAD) " &
+                                          "VALUES (@PRODUCTO, @SUCURSAL, @UBICACION, @STOCKMINIMO, @CANTIDADLIMITE, @LOTE, @INVENTARIO, ISNULL(@STOCKINICIAL, @CANTIDAD), @FECGRA, @COSTO, @CANTIDAD)",
+                                          "@PRODUCTO", Val(codProducto), "@SUCURSAL", Val(codSucursal), "@UBICACION", Texto(ubicacion), "@STOCKMINIMO", Numero(stockMinimo),
+                                          "@CANTIDADLIMITE", Numero(cantidadLimite), "@LOTE", Numero(codSucLote), "@INVENTARIO", Fecha(ultimoInventario), "@STOCKINICIAL", Numero(stockInicial),
+                                          "@FECGRA", Fecha(fechaGrabacion), "@COSTO", Numero(costo), "@CANTIDAD", Val(cantidad))
     End Function
 
     Public Function Actualizar(ByVal codProducto As Long, ByVal codSucursal As Long, ByVal costo As Decimal, ByVal cantidad As Decimal, ByVal codUsuario As Long, ByVal codEmpresa As Long) As Boolean
-        Return Sentencia.Grabar("UPDATE PRODUCTOSUCURSAL SET CANTIDAD = @CANTIDAD, COSTOPPALCIERRE = @COSTO, FECGRA = GETDATE() WHERE CODPRODUCTO = @PRODUCTO AND CODSUCURSAL = @SUCURSAL",
-                                "Producto Sucursal", CStr(codProducto), CStr(codSucursal), Sentencia.Accion.Modificar, codUsuario, codEmpresa,
-                                "@CANTIDAD", cantidad, "@COSTO", costo, "@PRODUCTO", codProducto, "@SUCURSAL", codSucursal)
+        Return SentTablas.Consulta.Grabar("Producto Sucursal", CStr(codProducto), CStr(codSucursal), SentTablas.Consulta.MODIFICAR, codUsuario, codEmpresa,
+                                          "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = @CANTIDAD, COSTOPPALCIERRE = @COSTO, FECGRA = GETDATE() WHERE CODPRODUCTO = @PRODUCTO AND CODSUCURSAL = @SUCURSAL",
+                                          "@CANTIDAD", cantidad, "@COSTO", costo, "@PRODUCTO", codProducto, "@SUCURSAL", codSucursal)
     End Function
 
     Private Function Texto(ByVal valor As String) As Object

@@ -10,7 +10,7 @@ Namespace SentSucursal
 ''' </summary>
 Public Class Sucursal
     Public Function DsRecorrerCodigo(ByVal codEmpresa As Long) As DataSet
-        Return Sentencia.Consulta("SELECT CODSUCURSAL FROM SUCURSAL WHERE CODEMPRESA = @EMPRESA ORDER BY CODSUCURSAL", "@EMPRESA", codEmpresa)
+        Return SentTablas.Consulta.Datos("SELECT CODSUCURSAL FROM SUCURSAL WHERE CODEMPRESA = @EMPRESA ORDER BY CODSUCURSAL", "@EMPRESA", codEmpresa)
     End Function
 
     ''' <summary>
@@ -18,7 +18,7 @@ Public Class Sucursal
     ''' DBNull.
     ''' </summary>
     Public Function DsRecorrerDescripcion(ByVal codigo As Long, ByVal codEmpresa As Long) As DataSet
-        Return Sentencia.Consulta("SELECT S.CODSUCURSAL, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(S.DIRECCION), '') AS DIRECCION, " &
+        Return SentTablas.Consulta.Datos("SELECT S.CODSUCURSAL, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(S.DIRECCION), '') AS DIRECCION, " &
             "ISNULL(RTRIM(S.TELEFONO), '') AS TELEFONO, ISNULL(RTRIM(S.NUMEROCASA), '') AS NUMEROCASA, ISNULL(S.CODZONA, 0) AS CODZONA, " &
             "ISNULL(RTRIM(Z.NUMZONA), '') AS NUMZONA, ISNULL(RTRIM(Z.DESZONA), '') AS DESZONA, " &
             "ISNULL(S.CUENTACOMISION, 0) AS CUENTACOMISION, ISNULL(RTRIM(C1.NUMPLANCUENTA), '') AS NUMCUENTACOMISION, ISNULL(RTRIM(C1.DESPLANCUENTA), '') AS DESCUENTACOMISION, " &
@@ -37,37 +37,40 @@ Public Class Sucursal
     Public Function Insertar(ByVal numero As String, ByVal descripcion As String, ByVal direccion As String, ByVal codZona As Object, ByVal telefono As String, ByVal codUsuario As Long, ByVal codEmpresa As Long,
                              ByVal cuentaComision As Object, ByVal cuentaIva As Object, ByVal cuentaIvaRenta As Object, ByVal cuentaRetencion As Object, ByVal codCiudadDE As Object,
                              ByVal nroContrato As String, ByVal shoppingUrl As String, ByVal numeroCasa As String) As Boolean
-        Return Sentencia.Grabar("DECLARE @CODIGO NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODSUCURSAL), 0) + 1 FROM SUCURSAL) " &
+        Return SentTablas.Consulta.Grabar("Sucursal", numero, descripcion, SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa,
+                                          "DECLARE @CODIGO NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODSUCURSAL), 0) + 1 FROM SUCURSAL) " &
             "INSERT INTO SUCURSAL (CODSUCURSAL, NUMSUCURSAL, DESSUCURSAL, DIRECCION, CODZONA, TELEFONO, CODUSUARIO, CODEMPRESA, FECGRA, CODSUCURSALPERTENECE, ESTADO, TIPO, " &
             "CUENTACOMISION, CUENTAIVA, CUENTAIVARENTA, CUENTARETENCION, CODCIUDADDE, NROCONTRATO, SHOPPINGURL, NUMEROCASA) " &
             "VALUES (@CODIGO, @NUMERO, @DESCRIPCION, @DIRECCION, @ZONA, @TELEFONO, @USUARIO, @EMPRESA, GETDATE(), @CODIGO, 0, 1, " &
             "@CUENTACOMISION, @CUENTAIVA, @CUENTAIVARENTA, @CUENTARETENCION, @CIUDADDE, @NROCONTRATO, @SHOPPINGURL, @NUMEROCASA)",
-            "Sucursal", numero, descripcion, Sentencia.Accion.Insertar, codUsuario, codEmpresa,
             Valores(numero, descripcion, direccion, codZona, telefono, codUsuario, cuentaComision, cuentaIva, cuentaIvaRenta, cuentaRetencion, codCiudadDE, nroContrato, shoppingUrl, numeroCasa, "@EMPRESA", codEmpresa))
     End Function
 
     Public Function Modificar(ByVal codigo As Long, ByVal numero As String, ByVal descripcion As String, ByVal direccion As String, ByVal codZona As Object, ByVal telefono As String, ByVal codUsuario As Long, ByVal codEmpresa As Long,
                               ByVal cuentaComision As Object, ByVal cuentaIva As Object, ByVal cuentaIvaRenta As Object, ByVal cuentaRetencion As Object, ByVal codCiudadDE As Object,
                               ByVal nroContrato As String, ByVal shoppingUrl As String, ByVal numeroCasa As String) As Boolean
-        Return Sentencia.Grabar("UPDATE SUCURSAL SET NUMSUCURSAL = @NUMERO, DESSUCURSAL = @DESCRIPCION, DIRECCION = @DIRECCION, CODZONA = @ZONA, TELEFONO = @TELEFONO, " &
+        Return SentTablas.Consulta.Grabar("Sucursal", numero, descripcion, SentTablas.Consulta.MODIFICAR, codUsuario, codEmpresa,
+                                          "UPDATE SUCURSAL SET NUMSUCURSAL = @NUMERO, DESSUCURSAL = @DESCRIPCION, DIRECCION = @DIRECCION, CODZONA = @ZONA, TELEFONO = @TELEFONO, " &
             "CODUSUARIO = @USUARIO, FECGRA = GETDATE(), CUENTACOMISION = @CUENTACOMISION, CUENTAIVA = @CUENTAIVA, CUENTAIVARENTA = @CUENTAIVARENTA, CUENTARETENCION = @CUENTARETENCION, " &
             "CODCIUDADDE = @CIUDADDE, NROCONTRATO = @NROCONTRATO, SHOPPINGURL = @SHOPPINGURL, NUMEROCASA = @NUMEROCASA WHERE CODSUCURSAL = @CODIGO",
-            "Sucursal", numero, descripcion, Sentencia.Accion.Modificar, codUsuario, codEmpresa,
             Valores(numero, descripcion, direccion, codZona, telefono, codUsuario, cuentaComision, cuentaIva, cuentaIvaRenta, cuentaRetencion, codCiudadDE, nroContrato, shoppingUrl, numeroCasa, "@CODIGO", codigo))
     End Function
 
     ''' <summary>
     ''' The branch's product rows without stock go with it; a branch that still holds stock keeps
-    ''' those rows.
+    ''' those rows. The screen gives no user, so no audit row is written.
     ''' </summary>
     Public Function Eliminar(ByVal codigo As Long) As Boolean
-        Return Sentencia.Borrar("SELECT RTRIM(NUMSUCURSAL) AS NUMERO, RTRIM(DESSUCURSAL) AS DESCRIPCION, CODUSUARIO, CODEMPRESA FROM SUCURSAL WHERE CODSUCURSAL = @CODIGO",
-                                "DELETE FROM PRODUCTOSUCURSAL WHERE CODSUCURSAL = @CODIGO AND ISNULL(CANTIDAD, 0) = 0 DELETE FROM SUCURSAL WHERE CODSUCURSAL = @CODIGO",
-                                "Sucursal", "@CODIGO", codigo)
+        Try
+            Return SentTablas.Consulta.Ejecutar("DELETE FROM PRODUCTOSUCURSAL WHERE CODSUCURSAL = @CODIGO AND ISNULL(CANTIDAD, 0) = 0 DELETE FROM SUCURSAL WHERE CODSUCURSAL = @CODIGO",
+                                                "@CODIGO", codigo) > 0
+        Catch ex As Exception
+            Return False
+        End Try
     End Function
 
     Public Function ComBoSucursal(ByVal codEmpresa As Long) As DataSet
-        Return Sentencia.Consulta("SELECT CODSUCURSAL, RTRIM(DESSUCURSAL) AS DESSUCURSAL FROM SUCURSAL WHERE CODEMPRESA = @EMPRESA ORDER BY NUMSUCURSAL", "@EMPRESA", codEmpresa)
+        Return SentTablas.Consulta.Datos("SELECT CODSUCURSAL, RTRIM(DESSUCURSAL) AS DESSUCURSAL FROM SUCURSAL WHERE CODEMPRESA = @EMPRESA ORDER BY NUMSUCURSAL", "@EMPRESA", codEmpresa)
     End Function
 
     ''' <summary>

@@ -1,12 +1,12 @@
 Namespace SentTipoArticulo
 ''' <summary>
-''' The article types of the Tipo de Articulo screen.
+''' The article types (TIPOARTICULO) of the Tipo de Articulo screen.
 ''' </summary>
 Public Class TipoArticulo
-    Inherits TablaMaestra
+    Inherits SentTablas.TablaDatos
 
     Public Sub New()
-        MyBase.New("TIPOARTICULO", "CODTIPOARTICULO", "NUMTIPOARTICULO", "DESTIPOARTICULO", "Tipo de Articulo")
+        MyBase.New("TIPOARTICULO", "TIPOARTICULO", "Tipo de Articulo")
     End Sub
 End Class
 End Namespace

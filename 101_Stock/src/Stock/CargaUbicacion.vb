@@ -28,7 +28,7 @@ Partial Public Class CargaUbicacion
 
 #End Region
 #Region "DECLARACIONES"
-    Dim sentProducto As New Producto
+    Dim sentProducto As New SentProducto.Producto
     Dim sentcadena As New Cadenas
 
     Dim CargarDatos As Boolean = True

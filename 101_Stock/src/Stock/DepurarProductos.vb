@@ -4,7 +4,7 @@ Imports SentProducto
 Namespace Stock
 Partial Public Class DepurarProductos
     Inherits System.Windows.Forms.Form
-    Private SentProducto As New Producto
+    Private SentProducto As New SentProducto.Producto
     Private dtDetalle As DataTable
     Private Color1 As String
     Private Color2 As String

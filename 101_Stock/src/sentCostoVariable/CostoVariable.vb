@@ -7,46 +7,46 @@ Namespace sentCostoVariable
 ''' </summary>
 Public Class CostoVariable
     Public Function DsRecorrerCodigo(ByVal codEmpresa As Long) As DataTable
-        Return Sentencia.ConsultaTabla("CODIGO", "SELECT DISTINCT CODSUCURSAL FROM COSTOVARIABLELISTA WHERE CODEMPRESA = @EMPRESA ORDER BY CODSUCURSAL", "@EMPRESA", codEmpresa)
+        Return Sentencia.Tabla("CODIGO", "SELECT DISTINCT CODSUCURSAL FROM COSTOVARIABLELISTA WHERE CODEMPRESA = @EMPRESA ORDER BY CODSUCURSAL", "@EMPRESA", codEmpresa)
     End Function
 
     ''' <summary>
     ''' The branch with its own programme (SUCURSAL.CODCENTRO), 0 and "" when it has none.
     ''' </summary>
     Public Function DsRecorrerDescripcion(ByVal codSucursal As Long, ByVal codEmpresa As Long) As DataTable
-        Return Sentencia.ConsultaTabla("DESCRIPCION", "SELECT S.CODSUCURSAL, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(S.CODCENTRO, 0) AS CODCENTRO, " &
-                                       "ISNULL(RTRIM(C.NUMCENTRO), '') AS NUMCENTRO, ISNULL(RTRIM(C.DESCENTRO), '') AS DESCENTRO FROM SUCURSAL S LEFT JOIN CENTROCOSTO C ON C.CODCENTRO = S.CODCENTRO " &
-                                       "WHERE S.CODSUCURSAL = @SUCURSAL AND S.CODEMPRESA = @EMPRESA", "@SUCURSAL", codSucursal, "@EMPRESA", codEmpresa)
+        Return Sentencia.Tabla("DESCRIPCION", "SELECT S.CODSUCURSAL, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(S.CODCENTRO, 0) AS CODCENTRO, " &
+                               "ISNULL(RTRIM(C.NUMCENTRO), '') AS NUMCENTRO, ISNULL(RTRIM(C.DESCENTRO), '') AS DESCENTRO FROM SUCURSAL S LEFT JOIN CENTROCOSTO C ON C.CODCENTRO = S.CODCENTRO " &
+                               "WHERE S.CODSUCURSAL = @SUCURSAL AND S.CODEMPRESA = @EMPRESA", "@SUCURSAL", codSucursal, "@EMPRESA", codEmpresa)
     End Function
 
     ''' <summary>
     ''' The branch's costs for the grid (table RESULTADO), in the order of its columns.
     ''' </summary>
     Public Function CargarCosto(ByVal codSucursal As Long) As DataTable
-        Return Sentencia.ConsultaTabla("RESULTADO", "SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, " &
-                                       "ISNULL(RTRIM(C.NUMCENTRO), '') AS NUMCENTRO, ISNULL(RTRIM(C.DESCENTRO), '') AS DESCENTRO, CV.COSTOVARIABLE, " &
-                                       "CONVERT(VARCHAR(10), CV.FECHAINI, 103) AS FECHAINI, ISNULL(CONVERT(VARCHAR(10), CV.FECHAFIN, 103), '') AS FECHAFIN " &
-                                       "FROM COSTOVARIABLELISTA CV INNER JOIN SUCURSAL S ON S.CODSUCURSAL = CV.CODSUCURSAL INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = CV.CODPRODUCTO " &
-                                       "LEFT JOIN CENTROCOSTO C ON C.CODCENTRO = CV.CODCENTRO WHERE CV.CODSUCURSAL = @SUCURSAL ORDER BY CV.FECHAINI, CV.CODCOSTOVARIABLE", "@SUCURSAL", codSucursal)
+        Return Sentencia.Tabla("RESULTADO", "SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, " &
+                               "ISNULL(RTRIM(C.NUMCENTRO), '') AS NUMCENTRO, ISNULL(RTRIM(C.DESCENTRO), '') AS DESCENTRO, CV.COSTOVARIABLE, " &
+                               "CONVERT(VARCHAR(10), CV.FECHAINI, 103) AS FECHAINI, ISNULL(CONVERT(VARCHAR(10), CV.FECHAFIN, 103), '') AS FECHAFIN " &
+                               "FROM COSTOVARIABLELISTA CV INNER JOIN SUCURSAL S ON S.CODSUCURSAL = CV.CODSUCURSAL INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = CV.CODPRODUCTO " &
+                               "LEFT JOIN CENTROCOSTO C ON C.CODCENTRO = CV.CODCENTRO WHERE CV.CODSUCURSAL = @SUCURSAL ORDER BY CV.FECHAINI, CV.CODCOSTOVARIABLE", "@SUCURSAL", codSucursal)
     End Function
 
     Public Function Insertar(ByVal codProducto As Long, ByVal codCentro As Long, ByVal codSucursal As Long, ByVal costo As Decimal, ByVal fechaInicio As String, ByVal fechaFin As String,
                              ByVal codUsuario As Long, ByVal codEmpresa As Long) As Boolean
-        Return Sentencia.Grabar("DECLARE @CODIGO NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODCOSTOVARIABLE), 0) + 1 FROM COSTOVARIABLELISTA) " &
-                                "INSERT INTO COSTOVARIABLELISTA (CODCOSTOVARIABLE, CODPRODUCTO, CODCENTRO, CODSUCURSAL, COSTOVARIABLE, FECHAINI, FECHAFIN, CODEMPRESA, CODUSUARIO, FECGRA) " &
-                                "VALUES (@CODIGO, @PRODUCTO, @CENTRO, @SUCURSAL, @COSTO, @FECHAINI, @FECHAFIN, @EMPRESA, @USUARIO, GETDATE())",
-                                "Costo Variable", CStr(codProducto), Descripcion(codSucursal, costo, fechaInicio, fechaFin), Sentencia.Accion.Insertar, codUsuario, codEmpresa,
-                                "@PRODUCTO", codProducto, "@CENTRO", Sentencia.Nulo(codCentro), "@SUCURSAL", codSucursal, "@COSTO", costo,
-                                "@FECHAINI", fechaInicio, "@FECHAFIN", FechaFinal(fechaFin), "@EMPRESA", codEmpresa, "@USUARIO", codUsuario)
+        Return SentTablas.Consulta.Grabar("Costo Variable", CStr(codProducto), Descripcion(codSucursal, costo, fechaInicio, fechaFin), SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa,
+                                          "DECLARE @CODIGO NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODCOSTOVARIABLE), 0) + 1 FROM COSTOVARIABLELISTA) " &
+                                          "INSERT INTO COSTOVARIABLELISTA (CODCOSTOVARIABLE, CODPRODUCTO, CODCENTRO, CODSUCURSAL, COSTOVARIABLE, FECHAINI, FECHAFIN, CODEMPRESA, CODUSUARIO, FECGRA) " &
+                                          "VALUES (@CODIGO, @PRODUCTO, @CENTRO, @SUCURSAL, @COSTO, @FECHAINI, @FECHAFIN, @EMPRESA, @USUARIO, GETDATE())",
+                                          "@PRODUCTO", codProducto, "@CENTRO", Sentencia.Nulo(codCentro), "@SUCURSAL", codSucursal, "@COSTO", costo,
+                                          "@FECHAINI", fechaInicio, "@FECHAFIN", FechaFinal(fechaFin), "@EMPRESA", codEmpresa, "@USUARIO", codUsuario)
     End Function
 
     Public Function Modificar(ByVal codProducto As Long, ByVal codCentro As Long, ByVal codSucursal As Long, ByVal costo As Decimal, ByVal fechaInicio As String, ByVal fechaFin As String,
                               ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codCostoVariable As Long) As Boolean
-        Return Sentencia.Grabar("UPDATE COSTOVARIABLELISTA SET CODPRODUCTO = @PRODUCTO, CODCENTRO = @CENTRO, CODSUCURSAL = @SUCURSAL, COSTOVARIABLE = @COSTO, FECHAINI = @FECHAINI, " &
-                                "FECHAFIN = @FECHAFIN, CODUSUARIO = @USUARIO, FECGRA = GETDATE() WHERE CODCOSTOVARIABLE = @CODIGO",
-                                "Costo Variable", CStr(codProducto), Descripcion(codSucursal, costo, fechaInicio, fechaFin), Sentencia.Accion.Modificar, codUsuario, codEmpresa,
-                                "@PRODUCTO", codProducto, "@CENTRO", Sentencia.Nulo(codCentro), "@SUCURSAL", codSucursal, "@COSTO", costo,
-                                "@FECHAINI", fechaInicio, "@FECHAFIN", FechaFinal(fechaFin), "@USUARIO", codUsuario, "@CODIGO", codCostoVariable)
+        Return SentTablas.Consulta.Grabar("Costo Variable", CStr(codProducto), Descripcion(codSucursal, costo, fechaInicio, fechaFin), SentTablas.Consulta.MODIFICAR, codUsuario, codEmpresa,
+                                          "UPDATE COSTOVARIABLELISTA SET CODPRODUCTO = @PRODUCTO, CODCENTRO = @CENTRO, CODSUCURSAL = @SUCURSAL, COSTOVARIABLE = @COSTO, FECHAINI = @FECHAINI, " &
+                                          "FECHAFIN = @FECHAFIN, CODUSUARIO = @USUARIO, FECGRA = GETDATE() WHERE CODCOSTOVARIABLE = @CODIGO",
+                                          "@PRODUCTO", codProducto, "@CENTRO", Sentencia.Nulo(codCentro), "@SUCURSAL", codSucursal, "@COSTO", costo,
+                                          "@FECHAINI", fechaInicio, "@FECHAFIN", FechaFinal(fechaFin), "@USUARIO", codUsuario, "@CODIGO", codCostoVariable)
     End Function
 
     ''' <summary>
@@ -55,16 +55,16 @@ Public Class CostoVariable
     ''' </summary>
     Public Function Eliminar(ByVal codProducto As Long, ByVal codCentro As Long, ByVal codSucursal As Long, ByVal costo As String, ByVal fechaInicio As String,
                              ByVal codUsuario As Long, ByVal codEmpresa As Long) As Boolean
-        Return Sentencia.Grabar("DELETE FROM COSTOVARIABLELISTA WHERE CODPRODUCTO = @PRODUCTO AND ISNULL(CODCENTRO, 0) = @CENTRO AND CODSUCURSAL = @SUCURSAL " &
-                                "AND COSTOVARIABLE = @COSTO AND FECHAINI = @FECHAINI",
-                                "Costo Variable", CStr(codProducto), Descripcion(codSucursal, CDec(costo), fechaInicio, ""), Sentencia.Accion.Eliminar, codUsuario, codEmpresa,
-                                "@PRODUCTO", codProducto, "@CENTRO", codCentro, "@SUCURSAL", codSucursal, "@COSTO", CDec(costo), "@FECHAINI", fechaInicio)
+        Return SentTablas.Consulta.Grabar("Costo Variable", CStr(codProducto), Descripcion(codSucursal, CDec(costo), fechaInicio, ""), SentTablas.Consulta.ELIMINAR, codUsuario, codEmpresa,
+                                          "DELETE FROM COSTOVARIABLELISTA WHERE CODPRODUCTO = @PRODUCTO AND ISNULL(CODCENTRO, 0) = @CENTRO AND CODSUCURSAL = @SUCURSAL " &
+                                          "AND COSTOVARIABLE = @COSTO AND FECHAINI = @FECHAINI",
+                                          "@PRODUCTO", codProducto, "@CENTRO", codCentro, "@SUCURSAL", codSucursal, "@COSTO", CDec(costo), "@FECHAINI", fechaInicio)
     End Function
 
     Public Function EliminarTodo(ByVal codSucursal As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long) As Boolean
-        Return Sentencia.Grabar("DELETE FROM COSTOVARIABLELISTA WHERE CODSUCURSAL = @SUCURSAL AND CODEMPRESA = @EMPRESA",
-                                "Costo Variable", CStr(codSucursal), "Todos los costos de la sucursal", Sentencia.Accion.Eliminar, codUsuario, codEmpresa,
-                                "@SUCURSAL", codSucursal, "@EMPRESA", codEmpresa)
+        Return SentTablas.Consulta.Grabar("Costo Variable", CStr(codSucursal), "Todos los costos de la sucursal", SentTablas.Consulta.ELIMINAR, codUsuario, codEmpresa,
+                                          "DELETE FROM COSTOVARIABLELISTA WHERE CODSUCURSAL = @SUCURSAL AND CODEMPRESA = @EMPRESA",
+                                          "@SUCURSAL", codSucursal, "@EMPRESA", codEmpresa)
     End Function
 
     Private Function Descripcion(ByVal codSucursal As Long, ByVal costo As Decimal, ByVal fechaInicio As String, ByVal fechaFin As String) As String
