@@ -99,14 +99,25 @@ Friend Class Sentencia
     ''' Runs escribir in a transaction: True once committed, False when it throws (rolled back).
     ''' </summary>
     Public Shared Function Grabar(ByVal escribir As Action(Of Sentencia)) As Boolean
+        Return Grabar(Function(t)
+                          escribir(t)
+                          Return True
+                      End Function, False)
+    End Function
+
+    ''' <summary>
+    ''' Runs escribir in a transaction: what it returns once committed, or fallo when it throws
+    ''' (rolled back).
+    ''' </summary>
+    Public Shared Function Grabar(Of R)(ByVal escribir As Func(Of Sentencia, R), ByVal fallo As R) As R
         Try
             Using t As New Sentencia
-                escribir(t)
+                Dim resultado As R = escribir(t)
                 t.Confirmar()
+                Return resultado
             End Using
-            Return True
         Catch ex As Exception
-            Return False
+            Return fallo
         End Try
     End Function
 
@@ -116,6 +127,14 @@ Friend Class Sentencia
     Public Shared Function Nulo(ByVal valor As Object) As Object
         If valor Is Nothing OrElse IsDBNull(valor) OrElse Val(valor & "") = 0 Then Return DBNull.Value
         Return valor
+    End Function
+
+    ''' <summary>
+    ''' A text that a screen leaves empty becomes NULL; another is trimmed.
+    ''' </summary>
+    Public Shared Function Texto(ByVal valor As String) As Object
+        If valor Is Nothing OrElse valor.Trim = "" Then Return DBNull.Value
+        Return valor.Trim
     End Function
 
     ''' <summary>

@@ -10,26 +10,21 @@ Public Class FormulaCosto
     Public Function Insertar(ByVal codSucursalPertenece As Long, ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Long,
                              ByVal codComprobante As Long, ByVal numero As String, ByVal fecha As String, ByVal cotizacion1 As String, ByVal cotizacion2 As String,
                              ByVal codProducto As Long, ByVal totalCosto As String, ByVal detalles As DataTable, ByVal ip As String) As Long
-        Try
-            Using t As New Sentencia
-                Dim codigo As Long = CLng(t.Escalar("SELECT ISNULL(MAX(CODFORMULA), 0) + 1 FROM FORMULACOSTO"))
-                Dim libre As Long = CLng(Val(numero))
-                Do While CInt(t.Escalar("SELECT COUNT(*) FROM FORMULACOSTO WHERE CODCOMPROBANTE = @COMPROBANTE AND NUMFORMULA = @NUMERO", "@COMPROBANTE", codComprobante, "@NUMERO", CStr(libre))) > 0
-                    libre += 1
-                Loop
-                t.Ejecutar("INSERT INTO FORMULACOSTO (CODFORMULA, NUMFORMULA, FECHAFORMULA, CODSUCURSAL, CODCOMPROBANTE, CODMONEDA, COTIZACION1, COTIZACION2, CODPRODUCTO, TOTALCOSTO, CODEMPRESA, CODUSUARIO, FECGRA) " &
-                           "VALUES (@CODIGO, @NUMERO, @FECHA, @SUCURSAL, @COMPROBANTE, @MONEDA, @COTIZACION1, @COTIZACION2, @PRODUCTO, @TOTAL, @EMPRESA, @USUARIO, GETDATE())",
-                           Cabecera(codigo, CStr(libre), fecha, codSucursal, codComprobante, codMoneda, cotizacion1, cotizacion2, codProducto, totalCosto, codUsuario, "@EMPRESA", codEmpresa))
-                Lineas(t, codigo, detalles)
-                t.Ejecutar("UPDATE DETPC SET ULTIMO = @NUMERO WHERE IP = @IP AND CODEMPRESA = @EMPRESA AND CODSUCURSAL = @SUCURSAL AND CODCOMPROBANTE = @COMPROBANTE",
-                           "@NUMERO", libre, "@IP", ip & "", "@EMPRESA", codEmpresa, "@SUCURSAL", codSucursalPertenece, "@COMPROBANTE", codComprobante)
-                t.Auditar("Formula de Costo", CStr(libre), "Producto = " & codProducto & " Fecha = " & fecha & " Total = " & totalCosto, SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa)
-                t.Confirmar()
-                Return codigo
-            End Using
-        Catch ex As Exception
-            Return 0
-        End Try
+        Return Sentencia.Grabar(Function(t)
+                                    Dim codigo As Long = CLng(t.Escalar("SELECT ISNULL(MAX(CODFORMULA), 0) + 1 FROM FORMULACOSTO"))
+                                    Dim libre As Long = CLng(Val(numero))
+                                    Do While CInt(t.Escalar("SELECT COUNT(*) FROM FORMULACOSTO WHERE CODCOMPROBANTE = @COMPROBANTE AND NUMFORMULA = @NUMERO", "@COMPROBANTE", codComprobante, "@NUMERO", CStr(libre))) > 0
+                                        libre += 1
+                                    Loop
+                                    t.Ejecutar("INSERT INTO FORMULACOSTO (CODFORMULA, NUMFORMULA, FECHAFORMULA, CODSUCURSAL, CODCOMPROBANTE, CODMONEDA, COTIZACION1, COTIZACION2, CODPRODUCTO, TOTALCOSTO, CODEMPRESA, CODUSUARIO, FECGRA) " &
+                                               "VALUES (@CODIGO, @NUMERO, @FECHA, @SUCURSAL, @COMPROBANTE, @MONEDA, @COTIZACION1, @COTIZACION2, @PRODUCTO, @TOTAL, @EMPRESA, @USUARIO, GETDATE())",
+                                               Cabecera(codigo, CStr(libre), fecha, codSucursal, codComprobante, codMoneda, cotizacion1, cotizacion2, codProducto, totalCosto, codUsuario, "@EMPRESA", codEmpresa))
+                                    Lineas(t, codigo, detalles)
+                                    t.Ejecutar("UPDATE DETPC SET ULTIMO = @NUMERO WHERE IP = @IP AND CODEMPRESA = @EMPRESA AND CODSUCURSAL = @SUCURSAL AND CODCOMPROBANTE = @COMPROBANTE",
+                                               "@NUMERO", libre, "@IP", ip & "", "@EMPRESA", codEmpresa, "@SUCURSAL", codSucursalPertenece, "@COMPROBANTE", codComprobante)
+                                    t.Auditar("Formula de Costo", CStr(libre), "Producto = " & codProducto & " Fecha = " & fecha & " Total = " & totalCosto, SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa)
+                                    Return codigo
+                                End Function, 0)
     End Function
 
     ''' <summary>
@@ -38,20 +33,14 @@ Public Class FormulaCosto
     Public Function Modificar(ByVal codigo As Long, ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Long,
                               ByVal codComprobante As Long, ByVal numero As String, ByVal fecha As String, ByVal cotizacion1 As String, ByVal cotizacion2 As String,
                               ByVal codProducto As Long, ByVal totalCosto As String, ByVal detalles As DataTable) As Boolean
-        Try
-            Using t As New Sentencia
-                t.Ejecutar("UPDATE FORMULACOSTO SET NUMFORMULA = @NUMERO, FECHAFORMULA = @FECHA, CODSUCURSAL = @SUCURSAL, CODCOMPROBANTE = @COMPROBANTE, CODMONEDA = @MONEDA, " &
-                           "COTIZACION1 = @COTIZACION1, COTIZACION2 = @COTIZACION2, CODPRODUCTO = @PRODUCTO, TOTALCOSTO = @TOTAL, CODUSUARIO = @USUARIO, FECGRA = GETDATE() WHERE CODFORMULA = @CODIGO",
-                           Cabecera(codigo, numero, fecha, codSucursal, codComprobante, codMoneda, cotizacion1, cotizacion2, codProducto, totalCosto, codUsuario))
-                t.Ejecutar("DELETE FROM FORMULACOSTODETALLE WHERE CODFORMULA = @CODIGO", "@CODIGO", codigo)
-                Lineas(t, codigo, detalles)
-                t.Auditar("Formula de Costo", numero, "Producto = " & codProducto & " Fecha = " & fecha & " Total = " & totalCosto, SentTablas.Consulta.MODIFICAR, codUsuario, codEmpresa)
-                t.Confirmar()
-            End Using
-            Return True
-        Catch ex As Exception
-            Return False
-        End Try
+        Return Sentencia.Grabar(Sub(t)
+                                    t.Ejecutar("UPDATE FORMULACOSTO SET NUMFORMULA = @NUMERO, FECHAFORMULA = @FECHA, CODSUCURSAL = @SUCURSAL, CODCOMPROBANTE = @COMPROBANTE, CODMONEDA = @MONEDA, " &
+                                               "COTIZACION1 = @COTIZACION1, COTIZACION2 = @COTIZACION2, CODPRODUCTO = @PRODUCTO, TOTALCOSTO = @TOTAL, CODUSUARIO = @USUARIO, FECGRA = GETDATE() WHERE CODFORMULA = @CODIGO",
+                                               Cabecera(codigo, numero, fecha, codSucursal, codComprobante, codMoneda, cotizacion1, cotizacion2, codProducto, totalCosto, codUsuario))
+                                    t.Ejecutar("DELETE FROM FORMULACOSTODETALLE WHERE CODFORMULA = @CODIGO", "@CODIGO", codigo)
+                                    Lineas(t, codigo, detalles)
+                                    t.Auditar("Formula de Costo", numero, "Producto = " & codProducto & " Fecha = " & fecha & " Total = " & totalCosto, SentTablas.Consulta.MODIFICAR, codUsuario, codEmpresa)
+                                End Sub)
     End Function
 
     ''' <summary>
@@ -60,16 +49,10 @@ Public Class FormulaCosto
     Public Function Eliminar(ByVal codigo As Long, ByVal codSucursal As Long, ByVal detalles As DataTable, ByVal linea As Integer, ByVal codEmpresa As Long, ByVal codComprobante As Long,
                              ByVal cotizacion1 As String, ByVal cotizacion2 As String, ByVal totalCosto As String, ByVal fecha As String, ByVal codMoneda As Long,
                              ByVal codUsuario As Long, ByVal numero As String) As Boolean
-        Try
-            Using t As New Sentencia
-                t.Ejecutar("DELETE FROM FORMULACOSTODETALLE WHERE CODFORMULA = @CODIGO DELETE FROM FORMULACOSTO WHERE CODFORMULA = @CODIGO", "@CODIGO", codigo)
-                t.Auditar("Formula de Costo", numero, "Sucursal = " & codSucursal & " Fecha = " & fecha & " Total = " & totalCosto & " Lineas = " & detalles.Rows.Count, SentTablas.Consulta.ELIMINAR, codUsuario, codEmpresa)
-                t.Confirmar()
-            End Using
-            Return True
-        Catch ex As Exception
-            Return False
-        End Try
+        Return Sentencia.Grabar(Sub(t)
+                                    t.Ejecutar("DELETE FROM FORMULACOSTODETALLE WHERE CODFORMULA = @CODIGO DELETE FROM FORMULACOSTO WHERE CODFORMULA = @CODIGO", "@CODIGO", codigo)
+                                    t.Auditar("Formula de Costo", numero, "Sucursal = " & codSucursal & " Fecha = " & fecha & " Total = " & totalCosto & " Lineas = " & detalles.Rows.Count, SentTablas.Consulta.ELIMINAR, codUsuario, codEmpresa)
+                                End Sub)
     End Function
 
     Public Function DsRecorrerCodigo(ByVal codEmpresa As Long) As DataTable

@@ -59,29 +59,24 @@ Public Class Ordenfabricacion
     ''' </summary>
     Friend Function Grabar(ByVal codigo As Long, ByVal fecha As String, ByVal codRubro As Object, ByVal codLinea As Object, ByVal modelo As String, ByVal cantidad As String,
                               ByVal observacion As String, ByVal codEmpresa As Long, ByVal numero As String, ByVal escribir As Action(Of Sentencia, Long)) As Long
-        Try
-            Dim nuevo As Boolean = codigo = 0
-            Using t As New Sentencia
-                Dim valores() As Object = {"@FECHA", fecha, "@RUBRO", Sentencia.Nulo(codRubro), "@LINEA", Sentencia.Nulo(codLinea), "@MODELO", modelo & "",
-                                           "@CANTIDAD", Val(cantidad), "@OBSERVACION", observacion & "", "@EMPRESA", codEmpresa, "@NUMERO", numero & ""}
-                If nuevo Then
-                    codigo = CLng(t.Escalar("SELECT ISNULL(MAX(CODORDENFABRICACION), 0) + 1 FROM ORDENFABRICACION"))
-                    t.Ejecutar("INSERT INTO ORDENFABRICACION (CODORDENFABRICACION, NUMORDENFABRICACION, FECHA, CODRUBRO, CODLINEA, MODELO, CANTIDADSOLICITADA, OBSERVACION, CODEMPRESA, FECGRA) " &
-                               "VALUES (@CODIGO, @NUMERO, @FECHA, @RUBRO, @LINEA, @MODELO, @CANTIDAD, @OBSERVACION, @EMPRESA, GETDATE())", valores.Concat({"@CODIGO", codigo}).ToArray())
-                Else
-                    t.Ejecutar("UPDATE ORDENFABRICACION SET NUMORDENFABRICACION = @NUMERO, FECHA = @FECHA, CODRUBRO = @RUBRO, CODLINEA = @LINEA, MODELO = @MODELO, " &
-                               "CANTIDADSOLICITADA = @CANTIDAD, OBSERVACION = @OBSERVACION, FECGRA = GETDATE() WHERE CODORDENFABRICACION = @CODIGO AND CODEMPRESA = @EMPRESA",
-                               valores.Concat({"@CODIGO", codigo}).ToArray())
-                End If
-                escribir(t, codigo)
-                t.Auditar("Orden de Fabricacion", numero, "Modelo = " & modelo & " Cantidad = " & cantidad & " Fecha = " & fecha,
-                          If(nuevo, SentTablas.Consulta.INSERTAR, SentTablas.Consulta.MODIFICAR), 0, codEmpresa)
-                t.Confirmar()
-            End Using
-            Return codigo
-        Catch ex As Exception
-            Return 0
-        End Try
+        Dim nuevo As Boolean = codigo = 0
+        Return Sentencia.Grabar(Function(t)
+                                    Dim valores() As Object = {"@FECHA", fecha, "@RUBRO", Sentencia.Nulo(codRubro), "@LINEA", Sentencia.Nulo(codLinea), "@MODELO", modelo & "",
+                                                               "@CANTIDAD", Val(cantidad), "@OBSERVACION", observacion & "", "@EMPRESA", codEmpresa, "@NUMERO", numero & ""}
+                                    If nuevo Then
+                                        codigo = CLng(t.Escalar("SELECT ISNULL(MAX(CODORDENFABRICACION), 0) + 1 FROM ORDENFABRICACION"))
+                                        t.Ejecutar("INSERT INTO ORDENFABRICACION (CODORDENFABRICACION, NUMORDENFABRICACION, FECHA, CODRUBRO, CODLINEA, MODELO, CANTIDADSOLICITADA, OBSERVACION, CODEMPRESA, FECGRA) " &
+                                                   "VALUES (@CODIGO, @NUMERO, @FECHA, @RUBRO, @LINEA, @MODELO, @CANTIDAD, @OBSERVACION, @EMPRESA, GETDATE())", valores.Concat({"@CODIGO", codigo}).ToArray())
+                                    Else
+                                        t.Ejecutar("UPDATE ORDENFABRICACION SET NUMORDENFABRICACION = @NUMERO, FECHA = @FECHA, CODRUBRO = @RUBRO, CODLINEA = @LINEA, MODELO = @MODELO, " &
+                                                   "CANTIDADSOLICITADA = @CANTIDAD, OBSERVACION = @OBSERVACION, FECGRA = GETDATE() WHERE CODORDENFABRICACION = @CODIGO AND CODEMPRESA = @EMPRESA",
+                                                   valores.Concat({"@CODIGO", codigo}).ToArray())
+                                    End If
+                                    escribir(t, codigo)
+                                    t.Auditar("Orden de Fabricacion", numero, "Modelo = " & modelo & " Cantidad = " & cantidad & " Fecha = " & fecha,
+                                              If(nuevo, SentTablas.Consulta.INSERTAR, SentTablas.Consulta.MODIFICAR), 0, codEmpresa)
+                                    Return codigo
+                                End Function, 0L)
     End Function
 
     Private Sub Lineas(ByVal t As Sentencia, ByVal codigo As Long, ByVal detalles As DataTable)

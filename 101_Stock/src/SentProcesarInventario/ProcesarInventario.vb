@@ -27,28 +27,23 @@ Public Class ProcesarInventario
     ''' </summary>
     Public Function ProcesarInventario(ByVal codSucursal As Integer, ByVal codUsuario As Integer, ByVal codEmpresa As Integer, ByVal codComprobante As Integer, ByVal codSubdiario As Integer,
                                        ByVal nroSeccion As Integer, ByVal datos As DataTable, ByVal codConcepto As Integer) As Long
-        Try
-            Using t As New Sentencia
-                Dim codigo As Long = CLng(t.Escalar("SELECT ISNULL(MAX(CODINVENTARIO), 0) + 1 FROM INVENTARIO"))
-                Dim numero As Long = CLng(t.Escalar("SELECT ISNULL(MAX(ULTIMO), 0) + 1 FROM DETPC WHERE IP = @IP AND CODEMPRESA = @EMPRESA AND CODSUCURSAL = @SUCURSAL AND CODCOMPROBANTE = @COMPROBANTE",
-                                                    "@IP", TERMINAL, "@EMPRESA", codEmpresa, "@SUCURSAL", codSucursal, "@COMPROBANTE", codComprobante))
-                t.Ejecutar("INSERT INTO INVENTARIO (CODINVENTARIO, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMINVENTARIO, FECHAINVENTARIO, TIPOINVENTARIO, ESTADO, " &
-                           "CODSUBDIARIO, NROSECCION, CODCONCEPTO, FECGRA) VALUES (@CODIGO, @USUARIO, @EMPRESA, @SUCURSAL, @COMPROBANTE, @NUMERO, @HOY, 1, 0, @SUBDIARIO, @SECCION, @CONCEPTO, GETDATE()) " &
-                           "UPDATE DETPC SET ULTIMO = @NUMERO WHERE IP = @IP AND CODEMPRESA = @EMPRESA AND CODSUCURSAL = @SUCURSAL AND CODCOMPROBANTE = @COMPROBANTE",
-                           "@CODIGO", codigo, "@USUARIO", codUsuario, "@EMPRESA", codEmpresa, "@SUCURSAL", codSucursal, "@COMPROBANTE", codComprobante, "@NUMERO", numero,
-                           "@HOY", Today, "@SUBDIARIO", codSubdiario, "@SECCION", nroSeccion, "@CONCEPTO", codConcepto, "@IP", TERMINAL)
-                For Each fila As DataRow In datos.Select("CODSUCURSAL = " & codSucursal)
-                    t.Ejecutar("INSERT INTO INVENTARIODETALLE (CODPRODUCTO, CODINVENTARIO, CANTIDAD, COSTOPP, FECGRA) VALUES (@PRODUCTO, @CODIGO, @CANTIDAD, @COSTO, GETDATE())",
-                               "@PRODUCTO", fila("CODPRODUCTO"), "@CODIGO", codigo, "@CANTIDAD", fila("CANTIDAD"), "@COSTO", fila("COSTOPP"))
-                Next
-                t.Auditar("Procesar Inventario", CStr(numero), "Sucursal = " & codSucursal & " Productos = " & datos.Select("CODSUCURSAL = " & codSucursal).Length,
-                          SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa)
-                t.Confirmar()
-                Return codigo
-            End Using
-        Catch ex As Exception
-            Return 0
-        End Try
+        Return Sentencia.Grabar(Function(t)
+                                    Dim codigo As Long = CLng(t.Escalar("SELECT ISNULL(MAX(CODINVENTARIO), 0) + 1 FROM INVENTARIO"))
+                                    Dim numero As Long = CLng(t.Escalar("SELECT ISNULL(MAX(ULTIMO), 0) + 1 FROM DETPC WHERE IP = @IP AND CODEMPRESA = @EMPRESA AND CODSUCURSAL = @SUCURSAL AND CODCOMPROBANTE = @COMPROBANTE",
+                                                                        "@IP", TERMINAL, "@EMPRESA", codEmpresa, "@SUCURSAL", codSucursal, "@COMPROBANTE", codComprobante))
+                                    t.Ejecutar("INSERT INTO INVENTARIO (CODINVENTARIO, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMINVENTARIO, FECHAINVENTARIO, TIPOINVENTARIO, ESTADO, " &
+                                               "CODSUBDIARIO, NROSECCION, CODCONCEPTO, FECGRA) VALUES (@CODIGO, @USUARIO, @EMPRESA, @SUCURSAL, @COMPROBANTE, @NUMERO, @HOY, 1, 0, @SUBDIARIO, @SECCION, @CONCEPTO, GETDATE()) " &
+                                               "UPDATE DETPC SET ULTIMO = @NUMERO WHERE IP = @IP AND CODEMPRESA = @EMPRESA AND CODSUCURSAL = @SUCURSAL AND CODCOMPROBANTE = @COMPROBANTE",
+                                               "@CODIGO", codigo, "@USUARIO", codUsuario, "@EMPRESA", codEmpresa, "@SUCURSAL", codSucursal, "@COMPROBANTE", codComprobante, "@NUMERO", numero,
+                                               "@HOY", Today, "@SUBDIARIO", codSubdiario, "@SECCION", nroSeccion, "@CONCEPTO", codConcepto, "@IP", TERMINAL)
+                                    For Each fila As DataRow In datos.Select("CODSUCURSAL = " & codSucursal)
+                                        t.Ejecutar("INSERT INTO INVENTARIODETALLE (CODPRODUCTO, CODINVENTARIO, CANTIDAD, COSTOPP, FECGRA) VALUES (@PRODUCTO, @CODIGO, @CANTIDAD, @COSTO, GETDATE())",
+                                                   "@PRODUCTO", fila("CODPRODUCTO"), "@CODIGO", codigo, "@CANTIDAD", fila("CANTIDAD"), "@COSTO", fila("COSTOPP"))
+                                    Next
+                                    t.Auditar("Procesar Inventario", CStr(numero), "Sucursal = " & codSucursal & " Productos = " & datos.Select("CODSUCURSAL = " & codSucursal).Length,
+                                              SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa)
+                                    Return codigo
+                                End Function, 0)
     End Function
 End Class
 End Namespace

@@ -52,16 +52,10 @@ Partial Public Class Producto
 
     Public Function InsertarUbicacion(ByVal zona As String, ByVal linea As String, ByVal modulo As String, ByVal nivel As String, ByVal lugar As String, ByVal estado As Integer,
                                       ByVal codSucursal As Object, ByVal codUsuario As Long, ByVal codEmpresa As Long) As Boolean
-        Try
-            Using t As New Sentencia
-                NuevoRack(t, zona, linea, modulo, nivel, lugar, estado, codSucursal, codUsuario, codEmpresa)
-                t.Auditar("Ubicacion", Descripcion(zona, linea, modulo, nivel, lugar), "Sucursal = " & codSucursal, SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa)
-                t.Confirmar()
-            End Using
-            Return True
-        Catch ex As Exception
-            Return False
-        End Try
+        Return Sentencia.Grabar(Sub(t)
+                                    NuevoRack(t, zona, linea, modulo, nivel, lugar, estado, codSucursal, codUsuario, codEmpresa)
+                                    t.Auditar("Ubicacion", Descripcion(zona, linea, modulo, nivel, lugar), "Sucursal = " & codSucursal, SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa)
+                                End Sub)
     End Function
 
     ''' <summary>
@@ -80,17 +74,11 @@ Partial Public Class Producto
     ''' </summary>
     Public Function InsertarUbicacionProducto(ByVal zona As String, ByVal linea As String, ByVal modulo As String, ByVal nivel As String, ByVal lugar As String, ByVal codProducto As Object,
                                               ByVal estado As Integer, ByVal codSucursal As Object, ByVal codUsuario As Long, ByVal codEmpresa As Long) As Boolean
-        Try
-            Using t As New Sentencia
-                Dim codigo As Long = NuevoRack(t, zona, linea, modulo, nivel, lugar, estado, codSucursal, codUsuario, codEmpresa)
-                Ocupar(t, codigo, zona, linea, modulo, nivel, lugar, codProducto, codSucursal, codUsuario, codEmpresa)
-                t.Auditar("Ubicacion de Producto", Descripcion(zona, linea, modulo, nivel, lugar), "Producto = " & codProducto, SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa)
-                t.Confirmar()
-            End Using
-            Return True
-        Catch ex As Exception
-            Return False
-        End Try
+        Return Sentencia.Grabar(Sub(t)
+                                    Dim codigo As Long = NuevoRack(t, zona, linea, modulo, nivel, lugar, estado, codSucursal, codUsuario, codEmpresa)
+                                    Ocupar(t, codigo, zona, linea, modulo, nivel, lugar, codProducto, codSucursal, codUsuario, codEmpresa)
+                                    t.Auditar("Ubicacion de Producto", Descripcion(zona, linea, modulo, nivel, lugar), "Producto = " & codProducto, SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa)
+                                End Sub)
     End Function
 
     ''' <summary>
@@ -98,18 +86,13 @@ Partial Public Class Producto
     ''' </summary>
     Public Function ModificarUbicacionProducto(ByVal zona As String, ByVal linea As String, ByVal modulo As String, ByVal nivel As String, ByVal lugar As String, ByVal codProducto As Object,
                                                ByVal codSucursal As Object, ByVal codUsuario As Long, ByVal codEmpresa As Long) As Boolean
-        Try
-            Using t As New Sentencia
-                Dim codigo As Object = t.Escalar("SELECT CODUBICACION FROM UBICACIONESTADO WHERE " & Lugar_, Sitio(zona, linea, modulo, nivel, lugar, codSucursal))
-                If codigo Is Nothing Then Return False
-                Ocupar(t, CLng(codigo), zona, linea, modulo, nivel, lugar, codProducto, codSucursal, codUsuario, codEmpresa)
-                t.Auditar("Ubicacion de Producto", Descripcion(zona, linea, modulo, nivel, lugar), "Producto = " & codProducto, SentTablas.Consulta.MODIFICAR, codUsuario, codEmpresa)
-                t.Confirmar()
-            End Using
-            Return True
-        Catch ex As Exception
-            Return False
-        End Try
+        Return Sentencia.Grabar(Function(t)
+                                    Dim codigo As Object = t.Escalar("SELECT CODUBICACION FROM UBICACIONESTADO WHERE " & Lugar_, Sitio(zona, linea, modulo, nivel, lugar, codSucursal))
+                                    If codigo Is Nothing Then Return False
+                                    Ocupar(t, CLng(codigo), zona, linea, modulo, nivel, lugar, codProducto, codSucursal, codUsuario, codEmpresa)
+                                    t.Auditar("Ubicacion de Producto", Descripcion(zona, linea, modulo, nivel, lugar), "Producto = " & codProducto, SentTablas.Consulta.MODIFICAR, codUsuario, codEmpresa)
+                                    Return True
+                                End Function, False)
     End Function
 
     ''' <summary>

@@ -61,15 +61,15 @@ Partial Public Class Producto
                                        ByVal ultimoCosto As String, ByVal porcenComi As String, ByVal imagen As String, ByVal codProveedor As Object, ByVal ordenListaPrecio As Object,
                                        ByVal codProcedencia As Object, ByVal pesable As Integer, ByVal observacion As String) As Boolean
         Dim valores As New Dictionary(Of String, Object) From {
-            {"CODRUBRO", Sentencia.Nulo(codRubro)}, {"CODFAMILIA", Sentencia.Nulo(codFamilia)}, {"CODLINEA", Sentencia.Nulo(codLinea)}, {"NUMCOLOR", Texto(numColor)},
-            {"COL_CODEMPRESA", If(Texto(numColor) Is DBNull.Value, DBNull.Value, Sentencia.Nulo(colCodEmpresa))}, {"NUMTALLE", Texto(numTalle)},
-            {"TAL_CODEMPRESA", If(Texto(numTalle) Is DBNull.Value, DBNull.Value, Sentencia.Nulo(talCodEmpresa))}, {"CODIVA", Sentencia.Nulo(codIva)}, {"CODMEDIDA", Sentencia.Nulo(codMedida)},
+            {"CODRUBRO", Sentencia.Nulo(codRubro)}, {"CODFAMILIA", Sentencia.Nulo(codFamilia)}, {"CODLINEA", Sentencia.Nulo(codLinea)}, {"NUMCOLOR", Sentencia.Texto(numColor)},
+            {"COL_CODEMPRESA", If(Sentencia.Texto(numColor) Is DBNull.Value, DBNull.Value, Sentencia.Nulo(colCodEmpresa))}, {"NUMTALLE", Sentencia.Texto(numTalle)},
+            {"TAL_CODEMPRESA", If(Sentencia.Texto(numTalle) Is DBNull.Value, DBNull.Value, Sentencia.Nulo(talCodEmpresa))}, {"CODIVA", Sentencia.Nulo(codIva)}, {"CODMEDIDA", Sentencia.Nulo(codMedida)},
             {"CODMONEDA", Sentencia.Nulo(codMoneda)}, {"CODESTADOPRODUCTO", Sentencia.Nulo(codEstadoProducto)}, {"CUENTAMERCADERIA", Sentencia.Nulo(cuentaMercaderia)},
             {"CUENTAVENTA", Sentencia.Nulo(cuentaVenta)}, {"CUENTACOSTO", Sentencia.Nulo(cuentaCosto)}, {"CODDESCUENTO", Sentencia.Nulo(codDescuento)},
             {"DESPRODUCTO", desProducto & ""}, {"CODIGOBARRA", codigoBarra & ""}, {"COSTOANTERIOR", Val(costoAnterior)}, {"STOCKMINIMO", Val(stockMinimo)},
-            {"STOCKMAXIMO", Val(stockMaximo)}, {"FECHAINGRESO", Texto(fechaIngreso)}, {"CODIGOORIGINAL", codigoOriginal & ""}, {"PRODUCTOACTIVO", If(Val(productoActivo & "") = 0, 0, 1)},
+            {"STOCKMAXIMO", Val(stockMaximo)}, {"FECHAINGRESO", Sentencia.Texto(fechaIngreso)}, {"CODIGOORIGINAL", codigoOriginal & ""}, {"PRODUCTOACTIVO", If(Val(productoActivo & "") = 0, 0, 1)},
             {"ULTIMOCOSTO", Val(ultimoCosto)}, {"COSTOPP", Val(ultimoCosto)}, {"PORCENCOMI", Val(porcenComi)}, {"CODPROVEEDOR", Sentencia.Nulo(codProveedor)},
-            {"ORDPRE", Val(ordenListaPrecio & "")}, {"CODPROCEDENCIA", Sentencia.Nulo(codProcedencia)}, {"PESABLE", pesable}, {"OBSERVACION", Texto(observacion)},
+            {"ORDPRE", Val(ordenListaPrecio & "")}, {"CODPROCEDENCIA", Sentencia.Nulo(codProcedencia)}, {"PESABLE", pesable}, {"OBSERVACION", Sentencia.Texto(observacion)},
             {"IMAGEN", Archivo(imagen)}}
         Try
             Alta(valores, codUsuario, codEmpresa)
@@ -95,19 +95,19 @@ Partial Public Class Producto
                                          ByVal nroHabSenacsa As String, ByVal lineaPresentacion As String, ByVal cortesPresentacion As String, ByVal imagen As String, ByVal cantidad As String) As Boolean
         Dim valores As New Dictionary(Of String, Object) From {
             {"CODIGOBARRA", codigoBarra & ""}, {"CODIGOORIGINAL", codigoOriginal & ""}, {"CODPROVEEDOR", Sentencia.Nulo(codProveedor)}, {"CODFAMILIA", Sentencia.Nulo(codFamilia)},
-            {"CODLINEA", Sentencia.Nulo(codLinea)}, {"CODRUBRO", Sentencia.Nulo(codRubro)}, {"NUMCOLOR", Texto(numColor)},
-            {"COL_CODEMPRESA", If(Texto(numColor) Is DBNull.Value, DBNull.Value, Sentencia.Nulo(colCodEmpresa))}, {"NUMTALLE", Texto(numTalle)},
-            {"TAL_CODEMPRESA", If(Texto(numTalle) Is DBNull.Value, DBNull.Value, Sentencia.Nulo(talCodEmpresa))}, {"CODIVA", Sentencia.Nulo(codIva)},
+            {"CODLINEA", Sentencia.Nulo(codLinea)}, {"CODRUBRO", Sentencia.Nulo(codRubro)}, {"NUMCOLOR", Sentencia.Texto(numColor)},
+            {"COL_CODEMPRESA", If(Sentencia.Texto(numColor) Is DBNull.Value, DBNull.Value, Sentencia.Nulo(colCodEmpresa))}, {"NUMTALLE", Sentencia.Texto(numTalle)},
+            {"TAL_CODEMPRESA", If(Sentencia.Texto(numTalle) Is DBNull.Value, DBNull.Value, Sentencia.Nulo(talCodEmpresa))}, {"CODIVA", Sentencia.Nulo(codIva)},
             {"CODMEDIDAEQUIVALENCIA", Sentencia.Nulo(codMedidaEquivalencia)}, {"CODESTADOPRODUCTO", Sentencia.Nulo(codEstadoProducto)}, {"CODMONEDA", Sentencia.Nulo(codMoneda)},
             {"CODDESCUENTO", Sentencia.Nulo(codDescuento)}, {"CUENTAMERCADERIA", Sentencia.Nulo(cuentaMercaderia)}, {"CUENTAVENTA", Sentencia.Nulo(cuentaVenta)},
-            {"CUENTACOSTO", Sentencia.Nulo(cuentaCosto)}, {"DESPRODUCTO", desProducto & ""}, {"FECHAINGRESO", Texto(fechaIngreso)},
+            {"CUENTACOSTO", Sentencia.Nulo(cuentaCosto)}, {"DESPRODUCTO", desProducto & ""}, {"FECHAINGRESO", Sentencia.Texto(fechaIngreso)},
             {"ACTUALIZARSTOCK", If((servicio & "").Trim = "1", 0, 1)}, {"ULTIMOCOSTO", Val(ultimoCosto)}, {"COSTOPP", Val(ultimoCosto)}, {"COSTOANTERIOR", Val(costoAnterior & "")},
-            {"PORCENCOMI", Val(porcenComi & "")}, {"CODMEDIDAPRESENTACION", Sentencia.Nulo(codMedidaPresentacion)}, {"PAISORIGEN", Texto(paisOrigen)},
-            {"OBSERVACION", Texto(observacion)}, {"STOCKMINIMO", Val(stockMinimo)}, {"STOCKMAXIMO", Val(stockMaximo)}, {"PESABLE", CInt(Val(pesable))},
+            {"PORCENCOMI", Val(porcenComi & "")}, {"CODMEDIDAPRESENTACION", Sentencia.Nulo(codMedidaPresentacion)}, {"PAISORIGEN", Sentencia.Texto(paisOrigen)},
+            {"OBSERVACION", Sentencia.Texto(observacion)}, {"STOCKMINIMO", Val(stockMinimo)}, {"STOCKMAXIMO", Val(stockMaximo)}, {"PESABLE", CInt(Val(pesable))},
             {"PRODUCTOACTIVO", 1}, {"CODCATEGORIA", Sentencia.Nulo(codCategoria)}, {"CODSUBCATEGORIA", Sentencia.Nulo(codSubCategoria)}, {"CODMARCA", Sentencia.Nulo(codMarca)},
             {"CODMEDIDA", Sentencia.Nulo(codMedida)}, {"CODATRIBUTO1PRO", Sentencia.Nulo(codAtributo1)}, {"CODATRIBUTO2PRO", Sentencia.Nulo(codAtributo2)},
-            {"CODSEGMENTO", Sentencia.Nulo(codSegmento)}, {"ORDPRE", Val(ordenListaPrecio)}, {"NROHABSENACSA", Texto(nroHabSenacsa)},
-            {"LINEAPRESENTACION", Texto(lineaPresentacion)}, {"CORTESPRESENTACION", Texto(cortesPresentacion)}, {"IMAGEN", Archivo(imagen)}}
+            {"CODSEGMENTO", Sentencia.Nulo(codSegmento)}, {"ORDPRE", Val(ordenListaPrecio)}, {"NROHABSENACSA", Sentencia.Texto(nroHabSenacsa)},
+            {"LINEAPRESENTACION", Sentencia.Texto(lineaPresentacion)}, {"CORTESPRESENTACION", Sentencia.Texto(cortesPresentacion)}, {"IMAGEN", Archivo(imagen)}}
         Try
             Alta(valores, codUsuario, codEmpresa)
             Return True
@@ -129,18 +129,12 @@ Partial Public Class Producto
     ''' none, for every product of the company: 0 when done, 1 on a failure.
     ''' </summary>
     Public Function ModificarStockMinimo(ByVal codProducto As Object, ByVal unidad As Object, ByVal intervalo As String, ByVal fecha As String, ByVal codUsuario As Long, ByVal codEmpresa As Long) As Long
-        Try
-            Using t As New Sentencia
-                t.Ejecutar("UPDATE PRODUCTOS SET STOCKMINIMO = ISNULL((" & Vendido("PRODUCTOS.CODPRODUCTO") & "), 0), FECGRA = GETDATE() " &
-                           "WHERE CODEMPRESA = @EMPRESA AND (@PRODUCTO = 0 OR CODPRODUCTO = @PRODUCTO)", Periodo(codProducto, unidad, intervalo, fecha, codEmpresa))
-                t.Auditar("Stock Minimo", CStr(Val(codProducto & "")), "Ventas de " & intervalo & If(Val(unidad & "") = 0, " dias", " meses") & " hasta " & fecha,
-                          SentTablas.Consulta.MODIFICAR, codUsuario, codEmpresa)
-                t.Confirmar()
-            End Using
-            Return 0
-        Catch ex As Exception
-            Return 1
-        End Try
+        Return If(Sentencia.Grabar(Sub(t)
+                                       t.Ejecutar("UPDATE PRODUCTOS SET STOCKMINIMO = ISNULL((" & Vendido("PRODUCTOS.CODPRODUCTO") & "), 0), FECGRA = GETDATE() " &
+                                                  "WHERE CODEMPRESA = @EMPRESA AND (@PRODUCTO = 0 OR CODPRODUCTO = @PRODUCTO)", Periodo(codProducto, unidad, intervalo, fecha, codEmpresa))
+                                       t.Auditar("Stock Minimo", CStr(Val(codProducto & "")), "Ventas de " & intervalo & If(Val(unidad & "") = 0, " dias", " meses") & " hasta " & fecha,
+                                                 SentTablas.Consulta.MODIFICAR, codUsuario, codEmpresa)
+                                   End Sub), 0, 1)
     End Function
 
     ''' <summary>
@@ -221,19 +215,14 @@ Partial Public Class Producto
     ''' empty and inventoried on the date given: how many were added, or 10 on a failure.
     ''' </summary>
     Public Function GeneracionCodigo(ByVal fecha As String, ByVal codSucursal As Object, ByVal codEmpresa As Long) As Long
-        Try
-            Using t As New Sentencia
-                Dim agregados As Integer = t.Ejecutar("INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) " &
-                    "SELECT P.CODPRODUCTO, S.CODSUCURSAL, 0, 0, @FECHA, GETDATE() FROM PRODUCTOS P INNER JOIN SUCURSAL S ON S.CODEMPRESA = P.CODEMPRESA " &
-                    "WHERE P.CODEMPRESA = @EMPRESA AND (@SUCURSAL = 0 OR S.CODSUCURSAL = @SUCURSAL) " &
-                    "AND NOT EXISTS (SELECT 1 FROM PRODUCTOSUCURSAL PS WHERE PS.CODPRODUCTO = P.CODPRODUCTO AND PS.CODSUCURSAL = S.CODSUCURSAL)",
-                    "@FECHA", fecha & "", "@EMPRESA", codEmpresa, "@SUCURSAL", Val(codSucursal & ""))
-                t.Confirmar()
-                Return agregados
-            End Using
-        Catch ex As Exception
-            Return 10
-        End Try
+        Return Sentencia.Grabar(Function(t)
+                                    Dim agregados As Integer = t.Ejecutar("INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) " &
+                                        "SELECT P.CODPRODUCTO, S.CODSUCURSAL, 0, 0, @FECHA, GETDATE() FROM PRODUCTOS P INNER JOIN SUCURSAL S ON S.CODEMPRESA = P.CODEMPRESA " &
+                                        "WHERE P.CODEMPRESA = @EMPRESA AND (@SUCURSAL = 0 OR S.CODSUCURSAL = @SUCURSAL) " &
+                                        "AND NOT EXISTS (SELECT 1 FROM PRODUCTOSUCURSAL PS WHERE PS.CODPRODUCTO = P.CODPRODUCTO AND PS.CODSUCURSAL = S.CODSUCURSAL)",
+                                        "@FECHA", fecha & "", "@EMPRESA", codEmpresa, "@SUCURSAL", Val(codSucursal & ""))
+                                    Return agregados
+                                End Function, 10)
     End Function
 
     ''' <summary>
@@ -326,11 +315,6 @@ Partial Public Class Producto
         Dim n As Integer = CInt(Val(intervalo))
         Dim desde As Date = If(Val(unidad & "") = 0, hasta.AddDays(-n), hasta.AddMonths(-n))
         Return New Object() {"@EMPRESA", codEmpresa, "@PRODUCTO", Val(codProducto & ""), "@DESDE", desde, "@HASTA", hasta}
-    End Function
-
-    Private Function Texto(ByVal valor As String) As Object
-        If valor Is Nothing OrElse valor.Trim = "" Then Return DBNull.Value
-        Return valor.Trim
     End Function
 
     Private Function Archivo(ByVal ruta As String) As Object

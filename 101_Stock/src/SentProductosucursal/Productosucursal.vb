@@ -26,7 +26,7 @@ Public Class Productosucursal
         Return SentTablas.Consulta.Grabar("Producto Sucursal", codProducto, codSucursal, SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa,
                                           "INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, UBICACION, STOCKMINIMO, CANTIDADLIMITE, CODSUCLOTE, ULTIMOINVENTARIO, STOCKINICIAL, FECGRA, COSTOPPALCIERRE, CANTIDAD) " &
                                           "VALUES (@PRODUCTO, @SUCURSAL, @UBICACION, @STOCKMINIMO, @CANTIDADLIMITE, @LOTE, @INVENTARIO, ISNULL(@STOCKINICIAL, @CANTIDAD), @FECGRA, @COSTO, @CANTIDAD)",
-                                          "@PRODUCTO", Val(codProducto), "@SUCURSAL", Val(codSucursal), "@UBICACION", Texto(ubicacion), "@STOCKMINIMO", Numero(stockMinimo),
+                                          "@PRODUCTO", Val(codProducto), "@SUCURSAL", Val(codSucursal), "@UBICACION", Sentencia.Texto(ubicacion), "@STOCKMINIMO", Numero(stockMinimo),
                                           "@CANTIDADLIMITE", Numero(cantidadLimite), "@LOTE", Numero(codSucLote), "@INVENTARIO", Fecha(ultimoInventario), "@STOCKINICIAL", Numero(stockInicial),
                                           "@FECGRA", Fecha(fechaGrabacion), "@COSTO", Numero(costo), "@CANTIDAD", Val(cantidad))
     End Function
@@ -37,18 +37,13 @@ Public Class Productosucursal
                                           "@CANTIDAD", cantidad, "@COSTO", costo, "@PRODUCTO", codProducto, "@SUCURSAL", codSucursal)
     End Function
 
-    Private Function Texto(ByVal valor As String) As Object
-        If valor Is Nothing OrElse valor.Trim = "" Then Return DBNull.Value
-        Return valor.Trim
-    End Function
-
     Private Function Numero(ByVal valor As String) As Object
-        If Texto(valor) Is DBNull.Value Then Return DBNull.Value
+        If Sentencia.Texto(valor) Is DBNull.Value Then Return DBNull.Value
         Return Val(valor.Replace(",", "."))
     End Function
 
     Private Function Fecha(ByVal valor As String) As Object
-        If Texto(valor) Is DBNull.Value OrElse valor.Trim.ToLower = "getdate()" Then Return Now
+        If Sentencia.Texto(valor) Is DBNull.Value OrElse valor.Trim.ToLower = "getdate()" Then Return Now
         Return valor.Trim
     End Function
 End Class
