@@ -25,9 +25,9 @@ Public Class Productosucursal
                              ByVal codUsuario As Long, ByVal codEmpresa As Long) As Boolean
         Return SentTablas.Consulta.Grabar("Producto Sucursal", codProducto, codSucursal, SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa,
                                           "INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, UBICACION, STOCKMINIMO, CANTIDADLIMITE, CODSUCLOTE, ULTIMOINVENTARIO, STOCKINICIAL, FECGRA, COSTOPPALCIERRE, CANTIDAD) " &
-                                          "VALUES (@PRODUCTO, @SUCURSAL, @UBICACION, @STOCKMINIMO, @CANTIDADLIMITE, @LOTE, @INVENTARIO, ISNULL(@STOCKINICIAL, @CANTIDAD), @FECGRA, @COSTO, @CANTIDAD)",
+                                          "VALUES (@PRODUCTO, @SUCURSAL, @UBICACION, @STOCKMINIMO, @CANTIDADLIMITE, @LOTE, @INVENTARIO, @STOCKINICIAL, @FECGRA, @COSTO, @CANTIDAD)",
                                           "@PRODUCTO", Val(codProducto), "@SUCURSAL", Val(codSucursal), "@UBICACION", Sentencia.Texto(ubicacion), "@STOCKMINIMO", Numero(stockMinimo),
-                                          "@CANTIDADLIMITE", Numero(cantidadLimite), "@LOTE", Numero(codSucLote), "@INVENTARIO", Fecha(ultimoInventario), "@STOCKINICIAL", Numero(stockInicial),
+                                          "@CANTIDADLIMITE", Numero(cantidadLimite), "@LOTE", Numero(codSucLote), "@INVENTARIO", Fecha(ultimoInventario), "@STOCKINICIAL", If(Sentencia.Texto(stockInicial) Is DBNull.Value, Val(cantidad), Numero(stockInicial)),
                                           "@FECGRA", Fecha(fechaGrabacion), "@COSTO", Numero(costo), "@CANTIDAD", Val(cantidad))
     End Function
 

@@ -19,19 +19,19 @@ Public Class Sucursal
     ''' </summary>
     Public Function DsRecorrerDescripcion(ByVal codigo As Long, ByVal codEmpresa As Long) As DataSet
         Return SentTablas.Consulta.Datos("SELECT S.CODSUCURSAL, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(S.DIRECCION), '') AS DIRECCION, " &
-            "ISNULL(RTRIM(S.TELEFONO), '') AS TELEFONO, ISNULL(RTRIM(S.NUMEROCASA), '') AS NUMEROCASA, ISNULL(S.CODZONA, 0) AS CODZONA, " &
-            "ISNULL(RTRIM(Z.NUMZONA), '') AS NUMZONA, ISNULL(RTRIM(Z.DESZONA), '') AS DESZONA, " &
-            "ISNULL(S.CUENTACOMISION, 0) AS CUENTACOMISION, ISNULL(RTRIM(C1.NUMPLANCUENTA), '') AS NUMCUENTACOMISION, ISNULL(RTRIM(C1.DESPLANCUENTA), '') AS DESCUENTACOMISION, " &
-            "ISNULL(S.CUENTAIVA, 0) AS CUENTAIVA, ISNULL(RTRIM(C2.NUMPLANCUENTA), '') AS NUMCUENTAIVA, ISNULL(RTRIM(C2.DESPLANCUENTA), '') AS DESCUENTAIVA, " &
-            "ISNULL(S.CUENTAIVARENTA, 0) AS CUENTAIVARENTA, ISNULL(RTRIM(C3.NUMPLANCUENTA), '') AS NUMCUENTAIVARENTA, ISNULL(RTRIM(C3.DESPLANCUENTA), '') AS DESCUENTAIVARENTA, " &
-            "ISNULL(S.CUENTARETENCION, 0) AS CUENTARETENCION, ISNULL(RTRIM(C4.NUMPLANCUENTA), '') AS NUMCUENTARETENCION, ISNULL(RTRIM(C4.DESPLANCUENTA), '') AS DESCUENTARETENCION, " &
-            "ISNULL(S.CODCIUDADDE, 0) AS CODCIUDADDE, ISNULL(RTRIM(CD.DESCIUDADDE), '') AS DESCIUDADDE, " &
-            "ISNULL(RTRIM(S.NROCONTRATO), '') AS NROCONTRATO, ISNULL(RTRIM(S.SHOPPINGURL), '') AS SHOPPINGURL " &
-            "FROM SUCURSAL S LEFT JOIN ZONA Z ON Z.CODZONA = S.CODZONA " &
-            "LEFT JOIN PLANCUENTAS C1 ON C1.CODPLANCUENTA = S.CUENTACOMISION LEFT JOIN PLANCUENTAS C2 ON C2.CODPLANCUENTA = S.CUENTAIVA " &
-            "LEFT JOIN PLANCUENTAS C3 ON C3.CODPLANCUENTA = S.CUENTAIVARENTA LEFT JOIN PLANCUENTAS C4 ON C4.CODPLANCUENTA = S.CUENTARETENCION " &
-            "LEFT JOIN CIUDADDE CD ON CD.CODCIUDADDE = S.CODCIUDADDE " &
-            "WHERE S.CODSUCURSAL = @CODIGO AND S.CODEMPRESA = @EMPRESA", "@CODIGO", codigo, "@EMPRESA", codEmpresa)
+                                         "ISNULL(RTRIM(S.TELEFONO), '') AS TELEFONO, ISNULL(RTRIM(S.NUMEROCASA), '') AS NUMEROCASA, ISNULL(S.CODZONA, 0) AS CODZONA, " &
+                                         "ISNULL(RTRIM(Z.NUMZONA), '') AS NUMZONA, ISNULL(RTRIM(Z.DESZONA), '') AS DESZONA, " &
+                                         "ISNULL(S.CUENTACOMISION, 0) AS CUENTACOMISION, ISNULL(RTRIM(C1.NUMPLANCUENTA), '') AS NUMCUENTACOMISION, ISNULL(RTRIM(C1.DESPLANCUENTA), '') AS DESCUENTACOMISION, " &
+                                         "ISNULL(S.CUENTAIVA, 0) AS CUENTAIVA, ISNULL(RTRIM(C2.NUMPLANCUENTA), '') AS NUMCUENTAIVA, ISNULL(RTRIM(C2.DESPLANCUENTA), '') AS DESCUENTAIVA, " &
+                                         "ISNULL(S.CUENTAIVARENTA, 0) AS CUENTAIVARENTA, ISNULL(RTRIM(C3.NUMPLANCUENTA), '') AS NUMCUENTAIVARENTA, ISNULL(RTRIM(C3.DESPLANCUENTA), '') AS DESCUENTAIVARENTA, " &
+                                         "ISNULL(S.CUENTARETENCION, 0) AS CUENTARETENCION, ISNULL(RTRIM(C4.NUMPLANCUENTA), '') AS NUMCUENTARETENCION, ISNULL(RTRIM(C4.DESPLANCUENTA), '') AS DESCUENTARETENCION, " &
+                                         "ISNULL(S.CODCIUDADDE, 0) AS CODCIUDADDE, ISNULL(RTRIM(CD.DESCIUDADDE), '') AS DESCIUDADDE, " &
+                                         "ISNULL(RTRIM(S.NROCONTRATO), '') AS NROCONTRATO, ISNULL(RTRIM(S.SHOPPINGURL), '') AS SHOPPINGURL " &
+                                         "FROM SUCURSAL S LEFT JOIN ZONA Z ON Z.CODZONA = S.CODZONA " &
+                                         "LEFT JOIN PLANCUENTAS C1 ON C1.CODPLANCUENTA = S.CUENTACOMISION LEFT JOIN PLANCUENTAS C2 ON C2.CODPLANCUENTA = S.CUENTAIVA " &
+                                         "LEFT JOIN PLANCUENTAS C3 ON C3.CODPLANCUENTA = S.CUENTAIVARENTA LEFT JOIN PLANCUENTAS C4 ON C4.CODPLANCUENTA = S.CUENTARETENCION " &
+                                         "LEFT JOIN CIUDADDE CD ON CD.CODCIUDADDE = S.CODCIUDADDE " &
+                                         "WHERE S.CODSUCURSAL = @CODIGO AND S.CODEMPRESA = @EMPRESA", "@CODIGO", codigo, "@EMPRESA", codEmpresa)
     End Function
 
     Public Function Insertar(ByVal numero As String, ByVal descripcion As String, ByVal direccion As String, ByVal codZona As Object, ByVal telefono As String, ByVal codUsuario As Long, ByVal codEmpresa As Long,
@@ -39,11 +39,11 @@ Public Class Sucursal
                              ByVal nroContrato As String, ByVal shoppingUrl As String, ByVal numeroCasa As String) As Boolean
         Return SentTablas.Consulta.Grabar("Sucursal", numero, descripcion, SentTablas.Consulta.INSERTAR, codUsuario, codEmpresa,
                                           "DECLARE @CODIGO NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODSUCURSAL), 0) + 1 FROM SUCURSAL) " &
-            "INSERT INTO SUCURSAL (CODSUCURSAL, NUMSUCURSAL, DESSUCURSAL, DIRECCION, CODZONA, TELEFONO, CODUSUARIO, CODEMPRESA, FECGRA, CODSUCURSALPERTENECE, ESTADO, TIPO, " &
-            "CUENTACOMISION, CUENTAIVA, CUENTAIVARENTA, CUENTARETENCION, CODCIUDADDE, NROCONTRATO, SHOPPINGURL, NUMEROCASA) " &
-            "VALUES (@CODIGO, @NUMERO, @DESCRIPCION, @DIRECCION, @ZONA, @TELEFONO, @USUARIO, @EMPRESA, GETDATE(), @CODIGO, 0, 1, " &
-            "@CUENTACOMISION, @CUENTAIVA, @CUENTAIVARENTA, @CUENTARETENCION, @CIUDADDE, @NROCONTRATO, @SHOPPINGURL, @NUMEROCASA)",
-            Valores(numero, descripcion, direccion, codZona, telefono, codUsuario, cuentaComision, cuentaIva, cuentaIvaRenta, cuentaRetencion, codCiudadDE, nroContrato, shoppingUrl, numeroCasa, "@EMPRESA", codEmpresa))
+                                          "INSERT INTO SUCURSAL (CODSUCURSAL, NUMSUCURSAL, DESSUCURSAL, DIRECCION, CODZONA, TELEFONO, CODUSUARIO, CODEMPRESA, FECGRA, CODSUCURSALPERTENECE, ESTADO, TIPO, " &
+                                          "CUENTACOMISION, CUENTAIVA, CUENTAIVARENTA, CUENTARETENCION, CODCIUDADDE, NROCONTRATO, SHOPPINGURL, NUMEROCASA) " &
+                                          "VALUES (@CODIGO, @NUMERO, @DESCRIPCION, @DIRECCION, @ZONA, @TELEFONO, @USUARIO, @EMPRESA, GETDATE(), @CODIGO, 0, 1, " &
+                                          "@CUENTACOMISION, @CUENTAIVA, @CUENTAIVARENTA, @CUENTARETENCION, @CIUDADDE, @NROCONTRATO, @SHOPPINGURL, @NUMEROCASA)",
+                                          Valores(numero, descripcion, direccion, codZona, telefono, codUsuario, cuentaComision, cuentaIva, cuentaIvaRenta, cuentaRetencion, codCiudadDE, nroContrato, shoppingUrl, numeroCasa, "@EMPRESA", codEmpresa))
     End Function
 
     Public Function Modificar(ByVal codigo As Long, ByVal numero As String, ByVal descripcion As String, ByVal direccion As String, ByVal codZona As Object, ByVal telefono As String, ByVal codUsuario As Long, ByVal codEmpresa As Long,
@@ -51,9 +51,9 @@ Public Class Sucursal
                               ByVal nroContrato As String, ByVal shoppingUrl As String, ByVal numeroCasa As String) As Boolean
         Return SentTablas.Consulta.Grabar("Sucursal", numero, descripcion, SentTablas.Consulta.MODIFICAR, codUsuario, codEmpresa,
                                           "UPDATE SUCURSAL SET NUMSUCURSAL = @NUMERO, DESSUCURSAL = @DESCRIPCION, DIRECCION = @DIRECCION, CODZONA = @ZONA, TELEFONO = @TELEFONO, " &
-            "CODUSUARIO = @USUARIO, FECGRA = GETDATE(), CUENTACOMISION = @CUENTACOMISION, CUENTAIVA = @CUENTAIVA, CUENTAIVARENTA = @CUENTAIVARENTA, CUENTARETENCION = @CUENTARETENCION, " &
-            "CODCIUDADDE = @CIUDADDE, NROCONTRATO = @NROCONTRATO, SHOPPINGURL = @SHOPPINGURL, NUMEROCASA = @NUMEROCASA WHERE CODSUCURSAL = @CODIGO",
-            Valores(numero, descripcion, direccion, codZona, telefono, codUsuario, cuentaComision, cuentaIva, cuentaIvaRenta, cuentaRetencion, codCiudadDE, nroContrato, shoppingUrl, numeroCasa, "@CODIGO", codigo))
+                                          "CODUSUARIO = @USUARIO, FECGRA = GETDATE(), CUENTACOMISION = @CUENTACOMISION, CUENTAIVA = @CUENTAIVA, CUENTAIVARENTA = @CUENTAIVARENTA, CUENTARETENCION = @CUENTARETENCION, " &
+                                          "CODCIUDADDE = @CIUDADDE, NROCONTRATO = @NROCONTRATO, SHOPPINGURL = @SHOPPINGURL, NUMEROCASA = @NUMEROCASA WHERE CODSUCURSAL = @CODIGO",
+                                          Valores(numero, descripcion, direccion, codZona, telefono, codUsuario, cuentaComision, cuentaIva, cuentaIvaRenta, cuentaRetencion, codCiudadDE, nroContrato, shoppingUrl, numeroCasa, "@CODIGO", codigo))
     End Function
 
     ''' <summary>
