@@ -568,7 +568,6 @@ Module Principal
             Dim dtr As DataRow = New SentConfiguracion.Configuracion().DsRecuperarConfiguracionMail().Rows(0)
             ' The new object is assigned before its fields are filled. A NULL column partway
             ' through leaves it partly set.
-#If FACTURACIONELECTRONICA Then
             FacturacionElectronica.Configuracion.ConfiguracionCorreo = New Emailer.ConfiguracionCorreo
             With FacturacionElectronica.Configuracion.ConfiguracionCorreo
                 .BCC = dtr.Item("BCC")
@@ -579,14 +578,12 @@ Module Principal
                 .puerto = dtr.Item("PUERTO")
                 .host = dtr.Item("HOST")
             End With
-#End If
 
         Catch ex As Exception
         End Try
         ' The handlers are registered even if loading the mail settings failed. Exceptions raised
         ' before the send Try (lookups, PDF export, file write) are not caught here and reach
         ' whoever invokes _EnvioCorreo.
-#If FACTURACIONELECTRONICA Then
         VentaDE._EnvioCorreo = Sub(cdc)
                                    Dim logger As LogFE = New LogFE("Envio de Correo de Ventas")
                                    Dim mensajeEnvio As String = ""
@@ -748,7 +745,6 @@ Module Principal
                                         End Try
 
                                     End Sub
-#End If
     End Sub
 
     Public Function GetCorreos(ByVal codCliente As Long) As String
