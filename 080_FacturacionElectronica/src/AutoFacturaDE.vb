@@ -19,6 +19,30 @@ Public Class AutoFacturaDE
         Return Configuracion.DataSource.AutoFactura
     End Function
 
+    Private pendientes As DataTable
+    Private establecimientoPendiente As String
+
+    ''' <summary>Takes the purchases of the table (CODCOMPRA) to be sent under the establishment by EnviarDEFirmado.</summary>
+    Public Sub generarDocXML(ByVal documentos As DataTable, ByVal establecimiento As String)
+        pendientes = documentos
+        establecimientoPendiente = establecimiento
+    End Sub
+
+    ''' <summary>
+    ''' Sends the purchases that generarDocXML took. With archivos each goes on its own and its answer
+    ''' keeps the signed XML and the printable copy (KuDE) the service returns; without, they go as one
+    ''' batch. EnviarMail mails each approved one. True when the service took them.
+    ''' </summary>
+    Public Async Function EnviarDEFirmado(ByVal EnviarMail As Boolean, ByVal archivos As Boolean) As Task(Of Boolean)
+        If pendientes Is Nothing OrElse pendientes.Rows.Count = 0 Then Return False
+        If Not archivos Then Return Await ProcesarDocumentoElectronicoAsincrono(pendientes, establecimientoPendiente, 0, Ws.TipoProcesado.Normal, EnviarMail)
+        Dim enviados As Boolean = True
+        For Each fila As DataRow In pendientes.Rows
+            enviados = Await ProcesarDocumentoElectronicoSincrono(CLng(fila(datosTabla.campoCodigo)), EnviarMail) AndAlso enviados
+        Next
+        Return enviados
+    End Function
+
     Protected Overrides ReadOnly Property datosTabla As DatosTabla
         Get
             Return getDatosTabla()

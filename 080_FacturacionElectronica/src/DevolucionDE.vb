@@ -293,6 +293,7 @@ Public Class DevolucionDE
         ' One ProcesarDE per instance, so event subscriptions and the log assignment persist
         ' across calls on this instance.
         _procesarDE = New ProcesarDE(EmpCodigo, Nothing, Nothing)
+        _procesarDE.Documento = Me
         AppPath = My.Application.Info.DirectoryPath
     End Sub
     Public Async Function ProcesarDocumentoElectronicoSincrono(_codDevolucion As Long, EnviarMail As Boolean) As Task(Of Boolean) Implements IDocumentoElectronico.ProcesarDocumentoElectronicoSincrono
@@ -395,6 +396,13 @@ Public Class DevolucionDE
         RaiseEvent ProcesoConcluido()
         ' Any nonzero result counts as success.
         Return resultado <> 0
+    End Function
+
+    ''' <summary>The batch of the credit-note screen: whether and where it prints are kept with the batch; it goes as production.</summary>
+    Public Function ProcesarNotaCreditoElectronicaAsincrono(dtNotaCreditos As DataTable, Establecimiento As String, codComprobante As Integer, imprimir As Boolean, impresora As String) As Task(Of Boolean)
+        Me.imprimir = imprimir
+        Me.impresora = impresora
+        Return ProcesarDocumentoElectronicoAsincrono(dtNotaCreditos, Establecimiento, codComprobante, Ws.TipoProcesado.Normal)
     End Function
 
     Sub DocumentoAprobado(cdc As String) Implements IDocumentoElectronico.DocumentoAprobado

@@ -21,6 +21,7 @@ Public MustInherit Class DocumentoDE
     Protected Sub New(ByVal _EmpCodigo As Int16)
         EmpCodigo = _EmpCodigo
         _ProcesarDE = New ProcesarDE(EmpCodigo, TxtLog)
+        _ProcesarDE.Documento = Me
     End Sub
 
     ''' <summary>The document's tables (its DatosTabla).</summary>
@@ -86,6 +87,16 @@ Public MustInherit Class DocumentoDE
         TxtLog.Register("--Proceso Terminado, comprobantes procesados =" & lote.Count, LogFE.LogType.NORMAL)
         RaiseEvent ProcesoConcluido()
         Return resultado <> 0
+    End Function
+
+    ''' <summary>
+    ''' The batch sending of the screens that process a period's documents: forma is how it goes
+    ''' (VentaDE.FormaDeEnvío, Normal is production). Printing after the send is the screens' own
+    ''' (imprimir, impresora); the batch sends no mail.
+    ''' </summary>
+    Public Function ProcesarFacturaElectronicaAsincrono(ByVal documentos As DataTable, ByVal Establecimiento As String, ByVal codComprobante As Integer,
+                                                        ByVal imprimir As Boolean, ByVal impresora As String, Optional ByVal forma As Integer = 0) As Task(Of Boolean)
+        Return ProcesarDocumentoElectronicoAsincrono(documentos, Establecimiento, codComprobante, CType(forma, Ws.TipoProcesado))
     End Function
 
     ''' <summary>Mails the approved document on its own task, through the class's mail callback.</summary>

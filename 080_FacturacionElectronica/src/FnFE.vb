@@ -5,10 +5,12 @@ Imports EsquemasFacturacionElectronica
 Namespace Global.FnFE
 
     ''' <summary>
-    ''' Helpers of the electronic documents: copying a row's columns onto a document's fields, the
-    ''' tables of codes that the senders take, and the check digit of a RUC or CDC.
+    ''' Funcion's helpers with those of the electronic documents: copying a row's columns onto a
+    ''' document's fields and the tables of codes that the senders take; the check digit of a RUC or
+    ''' CDC is Funcion's getDV.
     ''' </summary>
     Public Class FuncionFE
+        Inherits Funcion.Funcion
 
         ''' <summary>
         ''' Copies the column onto the field, converted to the field's type. A missing column or a
@@ -36,12 +38,14 @@ Namespace Global.FnFE
             Return tabla
         End Function
 
-        ''' <summary>The check digit of a RUC or a CDC, as Funcion.Funcion computes it.</summary>
-        Public Shared Function getDV(ByVal numero As String) As String
-            Return New Funcion.Funcion().getDV(numero)
-        End Function
-
     End Class
+
+    ''' <summary>FuncionFE's table of codes for the files that import FnFE alone and call it by name.</summary>
+    Public Module FnFEGlobales
+        Public Function makeDataTable(ByVal ParamArray columnas() As String) As DataTable
+            Return FuncionFE.makeDataTable(columnas)
+        End Function
+    End Module
 
     ''' <summary>
     ''' Where the electronic documents read their data and write the tax authority's answers.
@@ -60,6 +64,9 @@ Namespace Global.FnFE
         Function GuardarRespuesta(ByVal datosTabla As DatosTabla, ByVal codigo As Long, ByVal cdc As String, ByVal idOperacion As Long,
                                   ByVal xmlFirmado As String, ByVal estadoSet As String, ByVal mensajeSet As String, ByVal kude As String) As Boolean
         Function GuardarEstadoPorCDC(ByVal datosTabla As DatosTabla, ByVal cdc As String, ByVal estadoSet As String, ByVal mensajeSet As String) As Boolean
+        Function GuardarAnulacionPorCDC(ByVal datosTabla As DatosTabla, ByVal cdc As String, ByVal estadoSet As String, ByVal mensajeSet As String) As Boolean
+        Function GetDatosComprobante(ByVal codigo As Long, ByVal datosTabla As DatosTabla) As DataRow
+        Function GetRucCliente(ByVal numCliente As String, ByVal codEmpresa As Long) As String
     End Interface
 
     ''' <summary>
@@ -70,9 +77,18 @@ Namespace Global.FnFE
     Public Class MSSQL_DataSourceImp
         Implements IDataSource
 
-        ''' <summary>Shows the message on its own thread, so a sender running in the background is not held up.</summary>
+        ''' <summary>
+        ''' Shows the message without holding up the sender, which may run in the background: on the
+        ''' program's window thread when a window is open (Mono's windows take no box from another
+        ''' thread), else on its own thread.
+        ''' </summary>
         Public Shared Sub MsgBoxAsync(ByVal mensaje As String, Optional ByVal estilo As MsgBoxStyle = MsgBoxStyle.Information, Optional ByVal titulo As String = "Facturación Electrónica")
-            Task.Run(Sub() MsgBox(mensaje, estilo, titulo))
+            Dim ventana As Form = If(Application.OpenForms.Count > 0, Application.OpenForms(0), Nothing)
+            If ventana IsNot Nothing AndAlso ventana.IsHandleCreated Then
+                ventana.BeginInvoke(New Action(Sub() MsgBox(mensaje, estilo, titulo)))
+            Else
+                Task.Run(Sub() MsgBox(mensaje, estilo, titulo))
+            End If
         End Sub
 
         Private Function Tabla(ByVal sql As String, ByVal ParamArray parametros() As SqlParameter) As DataTable
@@ -188,6 +204,31 @@ Namespace Global.FnFE
         Public Function GuardarEstadoPorCDC(ByVal datosTabla As DatosTabla, ByVal cdc As String, ByVal estadoSet As String, ByVal mensajeSet As String) As Boolean Implements IDataSource.GuardarEstadoPorCDC
             Return Ejecutar("UPDATE " & datosTabla.nombreTablaDE & " SET ESTADOSET = @ESTADO, MENSAJESET = @MENSAJE WHERE CDC = @CDC",
                             New SqlParameter("@ESTADO", If(estadoSet, "")), New SqlParameter("@MENSAJE", If(mensajeSet, "")), New SqlParameter("@CDC", If(cdc, ""))) > 0
+        End Function
+
+        ''' <summary>Writes the authority's answer to the cancellation of the document with this CDC (ESTADOSET_ANULADO).</summary>
+        Public Function GuardarAnulacionPorCDC(ByVal datosTabla As DatosTabla, ByVal cdc As String, ByVal estadoSet As String, ByVal mensajeSet As String) As Boolean Implements IDataSource.GuardarAnulacionPorCDC
+            Return Ejecutar("UPDATE " & datosTabla.nombreTablaDE & " SET ESTADOSET_ANULADO = @ESTADO, MENSAJESET_ANULADO = @MENSAJE WHERE CDC = @CDC",
+                            New SqlParameter("@ESTADO", If(estadoSet, "")), New SqlParameter("@MENSAJE", If(mensajeSet, "")), New SqlParameter("@CDC", If(cdc, ""))) > 0
+        End Function
+
+        ''' <summary>
+        ''' The document's number and its answer row: NUMERO, CDC, ESTADOSET, MENSAJESET, PROTOCOLO,
+        ''' ESTADOSET_ANULADO, FECGRA and XML_FIRMADO; Nothing when the document does not exist.
+        ''' </summary>
+        Public Function GetDatosComprobante(ByVal codigo As Long, ByVal datosTabla As DatosTabla) As DataRow Implements IDataSource.GetDatosComprobante
+            Dim campo = datosTabla.campoCodigo
+            Dim dt = Tabla("SELECT RTRIM(T." & datosTabla.campoNumero & ") AS NUMERO, DE.CDC, DE.ESTADOSET, DE.MENSAJESET, DE.PROTOCOLO, DE.ESTADOSET_ANULADO, DE.FECGRA, DE.XML_FIRMADO " &
+                           "FROM " & datosTabla.nombreTabla & " T LEFT JOIN " & datosTabla.nombreTablaDE & " DE ON DE." & campo & " = T." & campo & " WHERE T." & campo & " = @CODIGO",
+                           New SqlParameter("@CODIGO", codigo))
+            Return If(dt.Rows.Count > 0, dt.Rows(0), Nothing)
+        End Function
+
+        ''' <summary>The RUC of the company's customer with this number, "" when it has none.</summary>
+        Public Function GetRucCliente(ByVal numCliente As String, ByVal codEmpresa As Long) As String Implements IDataSource.GetRucCliente
+            Dim dt = Tabla("SELECT RTRIM(ISNULL(RUC, '')) FROM CLIENTES WHERE NUMCLIENTE = @NUMERO AND CODEMPRESA = @EMPRESA",
+                           New SqlParameter("@NUMERO", If(numCliente, "").Trim), New SqlParameter("@EMPRESA", codEmpresa))
+            Return If(dt.Rows.Count > 0, CStr(dt.Rows(0)(0)), "")
         End Function
 
     End Class

@@ -11,6 +11,7 @@ Public Class LogFE
         Informativo
         TRACE
         ConsoleAndFile
+        Successful
     End Enum
 
     Private ReadOnly nombre As String

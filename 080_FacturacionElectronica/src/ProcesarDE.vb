@@ -13,6 +13,8 @@ Public Class ProcesarDE
     Public Event DocumentoElectronicoAprobado(ByVal cdc As String)
 
     Public Property Txtlog As LogFE
+    ''' <summary>The document this sender belongs to, for ProcesoDE; DocumentoDE and DevolucionDE set it.</summary>
+    Friend Property Documento As IDocumentoElectronico
     Private ReadOnly EmpCodigo As Short
     Private ReadOnly aviso As NotifyIcon
     Private ReadOnly WebService As New Ws
@@ -35,12 +37,12 @@ Public Class ProcesarDE
         End If
     End Sub
 
-    Private Shared Function Aprobado(ByVal estadoSet As String) As Boolean
+    Friend Shared Function Aprobado(ByVal estadoSet As String) As Boolean
         Return If(estadoSet, "").Trim.StartsWith("Aprobado", StringComparison.OrdinalIgnoreCase)
     End Function
 
     ''' <summary>False when the service is down or refuses the request; the message says why.</summary>
-    Private Function Respondio(ByVal response As RestSharp.IRestResponse, ByVal operacion As String) As Boolean
+    Friend Function Respondio(ByVal response As RestSharp.IRestResponse, ByVal operacion As String) As Boolean
         Dim estado As Integer = CInt(response.StatusCode)
         If estado >= 200 AndAlso estado < 300 Then Return True
         If estado = 400 Then
@@ -112,16 +114,42 @@ Public Class ProcesarDE
         End If
         For intento As Long = 0 To Configuracion.config.CantidadReintentos
             Await Task.Delay(CInt(Configuracion.config.CantidadPeticiones))
-            Dim consulta = Await WebService.ConsultaPorLote(RutaRespuesta(datosTabla), protocolo)
-            If consulta?.respuestaProcesamiento Is Nothing Then Continue For
-            For Each r In consulta.respuestaProcesamiento
-                Dim mensajeSet As String = String.Join(vbCrLf, If(r.resultados, New List(Of ConsultaDocumentoElectronico.Resultado)).Select(Function(x) x.mensajeSet))
-                fuenteDatos.GuardarEstadoPorCDC(datosTabla, r.cdc, r.estadoSet, mensajeSet)
-                If Aprobado(r.estadoSet) Then RaiseEvent DocumentoElectronicoAprobado(r.cdc)
-            Next
-            Exit For
+            If Await ConsultarLote(datosTabla, protocolo) Then Exit For
         Next
         Return 1
+    End Function
+
+    ''' <summary>Asks once for the batch's answer and writes each document's state; False while none came.</summary>
+    Private Async Function ConsultarLote(ByVal datosTabla As DatosTabla, ByVal protocolo As String) As Task(Of Boolean)
+        Dim consulta = Await WebService.ConsultaPorLote(RutaRespuesta(datosTabla), protocolo)
+        If consulta?.respuestaProcesamiento Is Nothing Then Return False
+        For Each r In consulta.respuestaProcesamiento
+            Dim mensajeSet As String = String.Join(vbCrLf, If(r.resultados, New List(Of ConsultaDocumentoElectronico.Resultado)).Select(Function(x) x.mensajeSet))
+            fuenteDatos.GuardarEstadoPorCDC(datosTabla, r.cdc, r.estadoSet, mensajeSet)
+            If Aprobado(r.estadoSet) Then RaiseEvent DocumentoElectronicoAprobado(r.cdc)
+        Next
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' The answer of the batch with this protocol number (NROLOTE) for the documents of the table
+    ''' named (VENTAS with the authority's code 1 is the sales' invoices): each document's state is
+    ''' written; False when the service gave none.
+    ''' </summary>
+    Public Async Function ActualizarPorLotes(ByVal nroLote As String, ByVal datos As Funcion.DatosTabla) As Task(Of Boolean)
+        Dim tablas As TablasDE = Configuracion.DataSource
+        For Each datosTabla In {tablas.Venta, tablas.Devolucion, tablas.NotaDebito, tablas.AutoFactura, tablas.NotaRemision(True), tablas.NotaRemision(False)}
+            If String.Equals(datosTabla.nombreTabla, datos.nombreTabla, StringComparison.OrdinalIgnoreCase) AndAlso datosTabla.codComprobanteSet = datos.codComprobanteSet Then
+                Txtlog.Register("--Consultando el lote " & nroLote, LogFE.LogType.NORMAL)
+                Return Await ConsultarLote(datosTabla, nroLote)
+            End If
+        Next
+        Return False
+    End Function
+
+    ''' <summary>Sends the documents of the table (their codes) as one batch of this sender's document, under the establishment given.</summary>
+    Public Function ProcesoDE(ByVal documentos As DataTable, ByVal establecimiento As String) As Task(Of Boolean)
+        Return Documento.ProcesarDocumentoElectronicoAsincrono(documentos, establecimiento, 0, Ws.TipoProcesado.Normal)
     End Function
 
 End Class

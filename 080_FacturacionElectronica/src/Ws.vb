@@ -43,10 +43,16 @@ Public Class Ws
         Me.url = url
     End Sub
 
-    Private Function Cliente() As RestClient
+    ''' <summary>The paths of the issuer's events under the service's address.</summary>
+    Public Const RutaCancelacion As String = "eventos/cancelacion"
+    Public Const RutaInutilizacion As String = "eventos/inutilizacion"
+    Public Const RutaNominacion As String = "eventos/nominacion"
+
+    ''' <summary>timeout in milliseconds; 0 gives 30 seconds.</summary>
+    Private Function Cliente(Optional ByVal timeout As Integer = 0) As RestClient
         Dim direccion As String = If(String.IsNullOrEmpty(url), Configuracion.config.URL, url)
         Dim c As New RestClient(If(direccion, ""))
-        c.Timeout = 30000
+        c.Timeout = If(timeout > 0, timeout, 30000)
         Return c
     End Function
 
@@ -71,6 +77,71 @@ Public Class Ws
         Dim kude = Newtonsoft.Json.JsonConvert.DeserializeObject(Of EsquemasVarios.kuDE)(r.Content)
         Return If(kude?.kudeBase64, "")
     End Function
+
+    ''' <summary>The authority's record of the taxpayer (the RUC without its check digit), Nothing when the service gives none.</summary>
+    Private Function ConsultarRuc(ByVal ruc As String, ByVal timeout As Integer) As EsquemasVarios.Ruc
+        Dim r = Cliente(timeout).Execute(New RestRequest(Configuracion.config.DireccionRuc & ruc, Method.GET))
+        If r.StatusCode <> HttpStatusCode.OK Then Return Nothing
+        Return Newtonsoft.Json.JsonConvert.DeserializeObject(Of EsquemasVarios.Ruc)(r.Content)
+    End Function
+
+    Private Shared Function SinDigito(ByVal documento As String) As String
+        documento = If(documento, "").Trim
+        If documento.Contains("-") Then documento = documento.Substring(0, documento.LastIndexOf("-"c))
+        Return documento
+    End Function
+
+    Private Shared Sub Avisar(ByVal aviso As WinPopup.WinPopup, ByVal texto As String)
+        If aviso Is Nothing Then
+            FnFE.MSSQL_DataSourceImp.MsgBoxAsync(texto, MsgBoxStyle.Information, "Consulta RUC")
+            Exit Sub
+        End If
+        aviso.WinPopupTitulo = "Consulta RUC"
+        aviso.WinPopupMensaje = texto
+        aviso.WinPopupAutoHide = True
+        aviso.WinPopupAutoShow = True
+    End Sub
+
+    ''' <summary>
+    ''' Checks the RUC of the customer of this number with the authority before the sale: a taxpayer
+    ''' that does not exist or is not ACTIVO, or a service that cannot be asked, is told in the popup
+    ''' and the customer box takes the focus back. It is a warning: cmdGrabar is left as the screen
+    ''' has it. A customer without RUC is not checked. timeout in milliseconds, 0 for 30 seconds.
+    ''' </summary>
+    Public Sub _consultaruc(ByVal txtCliente As TextBox, ByVal cmdGrabar As Button, ByVal aviso As WinPopup.WinPopup, ByVal timeout As Integer)
+        Dim ruc As String = SinDigito(Configuracion.dSource.GetRucCliente(txtCliente.Text, Configuracion.EmpCodigo))
+        If ruc = "" OrElse ruc = "0" Then Exit Sub
+        Dim datos = ConsultarRuc(ruc, timeout)
+        If datos Is Nothing Then
+            Avisar(aviso, "No se pudo consultar el RUC " & ruc & " en la SET")
+        ElseIf String.IsNullOrEmpty(datos.razonSocial) Then
+            Avisar(aviso, "El RUC " & ruc & " no existe en la SET" & If(String.IsNullOrEmpty(datos.msgRpta), "", ": " & datos.msgRpta))
+            txtCliente.Focus()
+        ElseIf Not String.Equals(If(datos.estado, "").Trim, "ACTIVO", StringComparison.OrdinalIgnoreCase) Then
+            Avisar(aviso, "El RUC " & ruc & " (" & datos.razonSocial & ") se encuentra " & datos.estado & " en la SET")
+            txtCliente.Focus()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A new customer's data from the authority: the RUC typed (or else the identity number) is
+    ''' looked up; when the taxpayer exists its name goes to txtApellido and, with no RUC typed, its
+    ''' RUC with the check digit to txtRUC. Its state, or why there is none, is told in the popup.
+    ''' </summary>
+    Public Sub consultarucnuevo(ByVal txtRUC As TextBox, ByVal txtCI As TextBox, ByVal txtApellido As TextBox, ByVal aviso As WinPopup.WinPopup, ByVal timeout As Integer)
+        Dim documento As String = SinDigito(If(txtRUC.Text.Trim <> "", txtRUC.Text, txtCI.Text))
+        If documento = "" OrElse documento = "0" Then Exit Sub
+        Dim datos = ConsultarRuc(documento, timeout)
+        If datos Is Nothing Then
+            Avisar(aviso, "No se pudo consultar el RUC " & documento & " en la SET")
+        ElseIf String.IsNullOrEmpty(datos.razonSocial) Then
+            Avisar(aviso, "El documento " & documento & " no existe en la SET")
+        Else
+            txtApellido.Text = datos.razonSocial.Trim
+            If txtRUC.Text.Trim = "" Then txtRUC.Text = If(datos.ruc, documento).Trim & "-" & New Funcion.Funcion().getDV(If(datos.ruc, documento).Trim)
+            Avisar(aviso, datos.razonSocial.Trim & ": " & datos.estado)
+        End If
+    End Sub
 
     ''' <summary>The authority's answer to the batch with this protocol number, or Nothing when none came.</summary>
     Public Async Function ConsultaPorLote(ByVal ruta As String, ByVal protocolo As String) As Task(Of ConsultaDocumentoElectronico.OK201)

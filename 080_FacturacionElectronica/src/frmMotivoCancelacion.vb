@@ -6,7 +6,7 @@
 Public Class frmMotivoCancelacion
     Inherits Form
 
-    Friend WithEvents cbxMotivoSET As ComboBox
+    Public WithEvents cbxMotivoSET As ComboBox
     Friend WithEvents cmdAceptar As Button
     Friend WithEvents cmdCancelar As Button
     Private ReadOnly tipoMotivo As Integer

@@ -271,9 +271,10 @@ Partial Public Class Funcion
 
     ''' <summary>
     ''' The check digit of a RUC (base 11): digits weighted 2, 3, ... 11 from the right, letters by
-    ''' their character code; a remainder above 1 gives 11 less it, else 0.
+    ''' their character code; a remainder above 1 gives 11 less it, else 0. Shared, so that FnFE.FuncionFE
+    ''' gives the same one.
     ''' </summary>
-    Public Function getDV(ByVal numero As String) As String
+    Public Shared Function getDV(ByVal numero As String) As String
         Dim cifras As New Text.StringBuilder
         For Each c As Char In If(numero, "").Trim.ToUpper
             cifras.Append(If(Char.IsDigit(c), CStr(c), CStr(AscW(c))))

@@ -299,13 +299,13 @@ FROM VISTA_CABECERA_VENTA_DE WHERE CODVENTA = " & codVenta)
             Dim destinatario As String = GetCorreos(TxtCliente.Tag)
             Dim correo As New Correo With {
                 .Destinatario = destinatario,
-                .CC = {ConfiguracionCorreo.CC},
-                .BCC = {ConfiguracionCorreo.BCC},
+                .CC = {FacturacionElectronica.Configuracion.ConfiguracionCorreo.CC},
+                .BCC = {FacturacionElectronica.Configuracion.ConfiguracionCorreo.BCC},
                 .Asunto = "Notificación de Cancelación de Comprobante Electrónico Nº " & cdc.Substring(11, 13),
                 .Adjuntos = {},
                 .Body = HtmlBody
             }
-            correo.Enviar(ConfiguracionCorreo, True)
+            correo.Enviar(FacturacionElectronica.Configuracion.ConfiguracionCorreo, True)
         End If
     End Sub
 

@@ -3,7 +3,6 @@ Imports System.Xml
 Imports System.Drawing.Printing
 Imports System.IO
 Imports System.Reflection
-Imports FnFE = FacturacionElectronica
 Imports System.Configuration
 Imports System.Data.SqlClient
 
@@ -581,7 +580,7 @@ Partial Public Class AutoFactura
 		Dim esElectronono As Short = CShort(sentFuncion.Validar_Tabla("ELECTRONICO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", TextBox3.Tag, CStr(EmpCodigo)))
 
 		If esElectronono = 1 Then
-			Dim dp As New FnFE.AutoFacturaDE(EmpCodigo)
+			Dim dp As New FacturacionElectronica.AutoFacturaDE(EmpCodigo)
 			Mensaje("Se esta iniciando el envio a la SET de este DE")
 			' The handler must be attached before the task starts so that the receipt event is not
 			' missed. It maps the returned CDC back to CODCOMPRA, with quotes doubled, and prints
