@@ -21,7 +21,7 @@ Partial Public Class MDIStock2
     ''' Opens a form as an MDI child of this window in normal state. It is the single entry point
     ''' used by every menu handler.
     ''' </summary>
-    Public Sub AbreForm(ByVal formulario As MetroFramework.Forms.MetroForm)
+    Public Sub AbreForm(ByVal formulario As Form)
 
         Dim numForms As Integer
         Dim i As Integer
