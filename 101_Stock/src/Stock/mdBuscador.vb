@@ -13,12 +13,13 @@ Module MdBuscador
     Public Campo4_clave As String
     ''' <summary>
     ''' Opens the lookup dialog modally and copies the chosen record into the module fields. It
-    ''' differs from Buscar_Tabla only in having no starting search text.
+    ''' differs from Buscar_Tabla only in having no starting search text. top limits the rows listed;
+    ''' the dialog does not use an order (order_by), as in Buscar_Tabla.
     ''' </summary>
     Public Sub Buscar_Tabla_Ultimo(ByVal nombre_tabla As String, ByVal nombre_campo_descripcion As String, ByVal nombre_campo_codigo As String, ByVal nombre_campo_numcodigo As String, _
                             Optional ByVal Titulo_Buscador As String = "", Optional ByVal sentencia_where As String = "", Optional ByVal group_by As String = "", Optional ByVal having As String = "", _
                             Optional ByVal opCampo1 As String = "", Optional ByVal opCampo1Text As String = "", Optional ByVal opCampo2 As String = "", Optional ByVal opCampo2Text As String = "", Optional ByVal opCampo3 As String = "", Optional ByVal opCampo3Text As String = "", _
-                            Optional ByVal opCampo4 As String = "", Optional ByVal opCampo4Text As String = "")
+                            Optional ByVal opCampo4 As String = "", Optional ByVal opCampo4Text As String = "", Optional ByVal top As String = "", Optional ByVal order_by As String = "")
         Dim buscador As New BuscadoresGrilla
         ' Assigning 0 to these String fields stores "0". A cancelled or closed dialog therefore
         ' leaves "0" in every field, not the previous record.
@@ -44,6 +45,7 @@ Module MdBuscador
         buscador.opCampo2Text = opCampo2Text
         buscador.opCampo3Text = opCampo3Text
         buscador.opCampo4Text = opCampo4Text
+        Limite(buscador, top)
         buscador.ShowDialog()
         ' Results are copied only on OK; any other close keeps the "0" reset values.
         If buscador.DialogResult = Windows.Forms.DialogResult.OK Then
@@ -67,7 +69,7 @@ Module MdBuscador
     Public Sub Buscar_Tabla(ByVal nombre_tabla As String, ByVal nombre_campo_descripcion As String, ByVal nombre_campo_codigo As String, ByVal nombre_campo_numcodigo As String, _
                             Optional ByVal Titulo_Buscador As String = "", Optional ByVal sentencia_where As String = "", Optional ByVal group_by As String = "", Optional ByVal having As String = "", _
                             Optional ByVal opCampo1 As String = "", Optional ByVal opCampo1Text As String = "", Optional ByVal opCampo2 As String = "", Optional ByVal opCampo2Text As String = "", Optional ByVal opCampo3 As String = "", Optional ByVal opCampo3Text As String = "", _
-                            Optional ByVal opCampo4 As String = "", Optional ByVal opCampo4Text As String = "", Optional ByVal PrimerasPalabras As String = "")
+                            Optional ByVal opCampo4 As String = "", Optional ByVal opCampo4Text As String = "", Optional ByVal PrimerasPalabras As String = "", Optional ByVal top As String = "")
         Dim buscador As New BuscadoresGrilla
         Campo_clave_tablas = 0
         Campo_numero_tablas = 0
@@ -91,6 +93,7 @@ Module MdBuscador
         buscador.opCampo4Text = opCampo4Text
 
         buscador.PrimerasPalabras = PrimerasPalabras
+        Limite(buscador, top)
 
         buscador.ShowDialog()
         If buscador.DialogResult = Windows.Forms.DialogResult.OK Then
@@ -104,6 +107,26 @@ Module MdBuscador
             Campo4_clave = paramts.Campo4
         End If
         buscador.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Buscar_Tabla as the sales screens call it, with the most rows to list (top) after an order
+    ''' (order_by) and a flag (opcion, as in Buscar_TablaF9) that the dialog does not use.
+    ''' </summary>
+    Public Sub Buscar_Tabla(ByVal nombre_tabla As String, ByVal nombre_campo_descripcion As String, ByVal nombre_campo_codigo As String, ByVal nombre_campo_numcodigo As String, _
+                            ByVal Titulo_Buscador As String, ByVal sentencia_where As String, ByVal group_by As String, ByVal having As String, _
+                            ByVal opCampo1 As String, ByVal opCampo1Text As String, ByVal opCampo2 As String, ByVal opCampo2Text As String, ByVal opCampo3 As String, ByVal opCampo3Text As String, _
+                            ByVal opCampo4 As String, ByVal opCampo4Text As String, ByVal PrimerasPalabras As String, ByVal order_by As String, ByVal opcion As Long, ByVal top As String)
+        Buscar_Tabla(nombre_tabla, nombre_campo_descripcion, nombre_campo_codigo, nombre_campo_numcodigo, Titulo_Buscador, sentencia_where, group_by, having, _
+                     opCampo1, opCampo1Text, opCampo2, opCampo2Text, opCampo3, opCampo3Text, opCampo4, opCampo4Text, PrimerasPalabras, top)
+    End Sub
+
+    ''' <summary>
+    ''' The callers' row limit ("100", "500"): the dialog lists at most that many rows (TOP), instead of
+    ''' its own 500 (100 with DISTINCT).
+    ''' </summary>
+    Private Sub Limite(ByVal buscador As BuscadoresGrilla, ByVal top As String)
+        If Val(top) > 0 Then buscador.CodigoTop = If(Funcion.Cadenas.Contiene("DISTINCT", CodigoBus), "DISTINCT", "") & " TOP " & Val(top) & " "
     End Sub
 
     ''' <summary>
