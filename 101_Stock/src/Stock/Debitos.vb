@@ -21,7 +21,7 @@ Partial Public Class Debitos
     Dim sentFuncion As Funcion.Funcion
     Dim sentfuncion2 As Funcion.Cadenas
     Dim sentVentas As Ventas
-    Dim sentIva As IVA
+    Dim sentIva As SentIva.Iva
     Dim SentSaldoCliente As SaldoCliente
     Dim sentautorizacion As Autorizacion
     Dim sentdetpc As SentRangoComprobanteDetalle.SentRangoComprobanteDetalle

@@ -635,5 +635,14 @@ Partial Public Class DescuentoProducto
         End If
     End Sub
 
+    Public Sub InformeDescuentoProducto()
+        Ver = New VerInformes
+        reporte = New infDescuentoProducto
+        reporte.SetDataSource(informe.InfDescuentoProducto)
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
 End Class
 End Namespace

@@ -430,7 +430,7 @@ Partial Public Class PrecioPrioridad
         ' The mode is read from the button caption that Modificar sets.
         If cmdGrabar.Text = "&Grabar" Then
 
-            TextBox1.Text = sentPrioridad.Insertar(CInt(UsuCodigo), EmpCodigo, TextBox2.Text, TextBox3.Text, TextBox4.Text, TextBox5.Text)
+            TextBox1.Text = sentPrioridad.Insertar(0, CInt(UsuCodigo), EmpCodigo, TextBox2.Text, TextBox3.Text, TextBox4.Text, TextBox5.Text)
             ' Insertar returns the new key; zero or less means nothing was saved.
             If TextBox1.Text > 0 Then
                 Mensaje("Registro guardado correctamente")
@@ -742,5 +742,14 @@ Partial Public Class PrecioPrioridad
     End Sub
 
 
+    Public Sub InformePrecioPrioridad()
+        Ver = New VerInformes
+        reporte = New infPrecioPrioridad
+        reporte.SetDataSource(informe.InfPrecioPrioridad)
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
 End Class
 End Namespace

@@ -1261,5 +1261,15 @@ salir_kp5:
             e.Handled = True
         End If
     End Sub
+
+    Public Sub InformeSucursal()
+        Ver = New VerInformes
+        reporte = New Reportes.infSucursal
+        reporte.SetDataSource(informe.InfSucursal)
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
 End Class
 End Namespace

@@ -220,7 +220,7 @@ Partial Public Class UnidadMedida
     Sub VerificarDatos()
         If CargarDatos = True Then
             ds.Clear()
-            ds = objUnidadMedida.DsRecorrerCodigo(EmpCodigo)
+            ds = EnDataSet(objUnidadMedida.DsRecorrerCodigo(EmpCodigo))
             AsignarDataBinds(ds)
             CargarDatos = False
             ' dtCodigo keeps the key list used by Buscar to find the row position of a searched
@@ -228,6 +228,24 @@ Partial Public Class UnidadMedida
             dtCodigo = ds.Tables("table")
         End If
     End Sub
+
+    ''' <summary>
+    ''' The data class hands back its own DataTable on every call; the screen binds a copy of it as
+    ''' table "Table".
+    ''' </summary>
+    Private Shared Function EnDataSet(ByVal dt As DataTable) As DataSet
+        Dim copia As DataTable = dt.Copy()
+        copia.TableName = "Table"
+        Return SentTablas.TablaDatos.Conjunto(copia)
+    End Function
+
+    ''' <summary>
+    ''' The SET unit of the record shown, which this screen does not edit and a change keeps.
+    ''' </summary>
+    Private Function UnidadSet() As String
+        If DsMover.Tables.Count = 0 OrElse DsMover.Tables(0).Rows.Count = 0 Then Return ""
+        Return DsMover.Tables(0).Rows(0)("CODUNIDADMEDIDADE").ToString()
+    End Function
 
     Sub Limpiar()
         TextBox1.Text = ""
@@ -357,7 +375,7 @@ Partial Public Class UnidadMedida
             Exit Sub
         End If
         If cmdGrabar.Text = "&Grabar" Then
-            If objUnidadMedida.Insertar(TextBox2.Text, TextBox3.Text, UsuCodigo, EmpCodigo) Then
+            If objUnidadMedida.Insertar(TextBox2.Text, TextBox3.Text, UsuCodigo, EmpCodigo, "") Then
                 Mensaje("Registro guardado correctamente")
             Else
                 Mensaje("El registro no se ha guardado")
@@ -367,7 +385,7 @@ Partial Public Class UnidadMedida
         End If
 
         If cmdGrabar.Text = "&Grabar Mod." And cmdGrabar.Enabled = True Then
-            If objUnidadMedida.Modificar(TextBox2.Text, TextBox3.Text, UsuCodigo, EmpCodigo) Then
+            If objUnidadMedida.Modificar(CLng(Val(TextBox1.Text)), TextBox2.Text, TextBox3.Text, UsuCodigo, EmpCodigo, UnidadSet()) Then
                 Mensaje("Registro Modificado")
             Else
                 Mensaje("Registro No se Modifico")
@@ -420,7 +438,7 @@ Partial Public Class UnidadMedida
             frm.ShowDialog()
             If frm.DialogResult = DialogResult.Yes Then
                 ' Deletion is by the hidden numeric key, not by the code shown to the user.
-                If objUnidadMedida.Eliminar(CLng(TextBox1.Text)) Then
+                If objUnidadMedida.Eliminar(CLng(TextBox1.Text), TextBox2.Text, TextBox3.Text, UsuCodigo, EmpCodigo) Then
                     Limpiar()
                     CargarDatos = True
                     VerificarDatos()
@@ -490,7 +508,7 @@ Partial Public Class UnidadMedida
         DsMover.Dispose()
         DsMover.Clear()
         'AJUSTAR EL DATASET DE MOVER
-        DsMover = objUnidadMedida.DsRecorrerDescripcion(CLng(Val(TextBox1.Text)), EmpCodigo)
+        DsMover = EnDataSet(objUnidadMedida.DsRecorrerDescripcion(CLng(Val(TextBox1.Text))))
         TextBox2.DataBindings.Add(New Binding("Text", DsMover, "Table.NUMMEDIDA"))
         TextBox3.DataBindings.Add(New Binding("Text", DsMover, "Table.DESMEDIDA"))
 
@@ -512,7 +530,7 @@ Partial Public Class UnidadMedida
         DsMover.Dispose()
         DsMover.Clear()
         'AJUSTAR EL DATASET DE MOVER
-        DsMover = objUnidadMedida.DsRecorrerDescripcion(parametro_busqueda, EmpCodigo)
+        DsMover = EnDataSet(objUnidadMedida.DsRecorrerDescripcion(parametro_busqueda))
         TextBox2.DataBindings.Add(New Binding("Text", DsMover, "Table.NUMMEDIDA"))
         TextBox3.DataBindings.Add(New Binding("Text", DsMover, "Table.DESMEDIDA"))
 
@@ -589,6 +607,16 @@ Partial Public Class UnidadMedida
 
     Private Sub cmdReporte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReporte.Click
         InformePlanModelo()
+    End Sub
+
+    Public Sub InformePlanModelo()
+        Ver = New VerInformes
+        reporte = New infUnidadMedida
+        reporte.SetDataSource(informe.InfUnidadMedida)
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
     End Sub
 End Class
 End Namespace

@@ -20,7 +20,7 @@ Partial Public Class VentasCaja
     Private sentVentas As New SentVentasCaja.VentasCaja
     Private nroserie As String = ""
     Private sentPresupuesto As New SentPresupuestoVenta.PresupuestoVenta
-    Private sentIva As New Iva
+    Private sentIva As New SentIva.Iva
     Private SentSaldoCliente As New SentSaldoCliente.SaldoCliente
     Private sentautorizacion As New SentAutorizacion.Autorizacion
     Private sentdetpc As New DetPc

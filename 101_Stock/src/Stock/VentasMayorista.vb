@@ -23,7 +23,7 @@ Partial Public Class VentasMayorista
     ''' </summary>
     Private sentVentas As Ventas
     Private sentPresupuesto As PresupuestoVenta
-    Private sentIva As Iva
+    Private sentIva As SentIva.Iva
     Private SentSaldoCliente As SaldoCliente
     Private sentautorizacion As Autorizacion
     ''' <summary>

@@ -31,7 +31,7 @@ Partial Public Class VentasMinoristas2
     Inherits System.Windows.Forms.Form
 
     Public sentVentas As New Ventas
-    Dim sentIva As New IVA
+    Dim sentIva As New SentIva.Iva
     Public SentCierreCaja As New CierreCaja
     Dim dtDatos As New DataTable
     Public CargarDatos As Boolean = True

@@ -47,7 +47,7 @@ Partial Public Class VentasPDVnuevo
     Private sentFuncion As Funcion.Funcion
     Private sentfuncion2 As Funcion.Cadenas
     Private sentVentas As SentVentas.VentasPDV
-    Private sentIva As IVA
+    Private sentIva As SentIva.Iva
     Private SentSaldoCliente As SentSaldoCliente.SaldoCliente
     Private sentautorizacion As SentAutorizacion.Autorizacion
     Private sentdetpc As SentRangoComprobanteDetalle.SentRangoComprobanteDetalle
