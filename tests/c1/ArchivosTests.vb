@@ -13,8 +13,11 @@ End Class
 ''' </summary>
 <Collection("Archivos")>
 Public Class ArchivosTests
+    Implements IDisposable
 
     Private ReadOnly servidor As SqlServerFixture
+    ''' <summary>The screens run under the machine's culture (es-PY), as Main runs them.</summary>
+    Private ReadOnly cultura As New Cultura("es-PY")
 
     Public Sub New(ByVal servidor As SqlServerFixture)
         Me.servidor = servidor
@@ -23,6 +26,10 @@ Public Class ArchivosTests
         Principal.funcion = New Funcion.Funcion
         Principal.informe = New SentInformes.Informes With {.empCodigo = 1, .empDescripcion = "EMPRESA"}
         If Principal.MDI Is Nothing Then Principal.MDI = New MDIStock2
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        cultura.Dispose()
     End Sub
 
     Private Function Valor(ByVal sql As String) As Object
@@ -79,6 +86,112 @@ Public Class ArchivosTests
             Pulsar(zona.cmdPrimero)
             Assert.Equal("Z1", zona.TextBox1.Text)
             Assert.Equal("LUQUE", zona.ComboBox1.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EstadoDelProducto_AltaModificacionYBaja()
+        Using estado As New EstadoProducto
+            estado.Show()
+            Alta(estado, "NU", "NUEVO")
+            Assert.Equal("NUEVO", Valor("SELECT DESESTADOPRODUCTO FROM ESTADOPRODUCTO WHERE NUMESTADOPRODUCTO = 'NU'"))
+            Pulsar(estado.cmdModificar)
+            estado.TextBox2.Text = "USADO"
+            Pulsar(estado.cmdGrabar)
+            Assert.Equal("USADO", Valor("SELECT DESESTADOPRODUCTO FROM ESTADOPRODUCTO WHERE NUMESTADOPRODUCTO = 'NU'"))
+            Pulsar(estado.cmdEliminar)
+            Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM ESTADOPRODUCTO")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ResponsableDeCompra_SeGuardaPorSuNumero()
+        Using responsable As New ResponsableCompra
+            responsable.Show()
+            Alta(responsable, "R1", "JUAN")
+            Alta(responsable, "R2", "PEDRO")
+            Pulsar(responsable.cmdPrimero)
+            Assert.Equal("R1", responsable.TextBox1.Text)
+            Assert.Equal("JUAN", responsable.TextBox2.Text)
+            Pulsar(responsable.cmdModificar)
+            responsable.TextBox2.Text = "JUAN PEREZ"
+            Pulsar(responsable.cmdGrabar)
+            Assert.Equal("JUAN PEREZ", Valor("SELECT DESRESPONSABLE FROM RESPONSABLE WHERE NUMRESPONSABLE = 'R1'"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CobradorYVendedor_GuardanElUsuarioQueCobraOVende()
+        Using cobrador As New Cobrador, vendedor As New Vendedor
+            cobrador.Show()
+            Alta(cobrador, "1", "COBRADOR UNO", Sub() cobrador.ComboBox1.Text = "ADMIN")
+            Assert.Equal(1L, CLng(Valor("SELECT USUARIO FROM COBRADOR WHERE NUMCOBRADOR = 1")))
+            vendedor.Show()
+            Alta(vendedor, "V1", "VENDEDOR UNO", Sub()
+                                                     vendedor.ComboBox1.Text = "ADMIN"
+                                                     vendedor.TextBox4.Text = (2.5D).ToString()
+                                                     vendedor.CheckBox1.Checked = True
+                                                 End Sub)
+            Assert.Equal(2.5D, CDec(Valor("SELECT PORCOMISION FROM VENDEDOR WHERE NUMVENDEDOR = 'V1'")))
+            Assert.Equal(1L, CLng(Valor("SELECT ESTADOVENDEDOR FROM VENDEDOR WHERE NUMVENDEDOR = 'V1'")))
+            Pulsar(vendedor.cmdPrimero)
+            Assert.Equal("ADMIN", vendedor.ComboBox1.Text)
+            Assert.True(vendedor.CheckBox1.Checked)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Iva_LaTasaConPrioridadEsLaUnica()
+        Using iva As New IVA
+            iva.Show()
+            Alta(iva, "10", "IVA 10%", Sub()
+                                          iva.TextBox3.Text = "10"
+                                          iva.TextBox4.Text = "11"
+                                          iva.CheckBox1.Checked = True
+                                      End Sub)
+            Alta(iva, "5", "IVA 5%", Sub()
+                                        iva.TextBox3.Text = "5"
+                                        iva.TextBox4.Text = "21"
+                                        iva.CheckBox1.Checked = True
+                                    End Sub)
+            Assert.Equal("5", Valor("SELECT RTRIM(NUMIVA) FROM IVA WHERE PRIORIDAD = 1"))
+            Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM IVA WHERE PRIORIDAD = 1")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Proveedor_SeGuardaEnSuZona()
+        Valor("INSERT INTO PAIS (CODPAIS, CODEMPRESA, NUMPAIS, DESPAIS) VALUES (90, 1, 'AR', 'ARGENTINA') " &
+              "INSERT INTO DEPARTAMENTO (CODDEPARTAMENTO, CODEMPRESA, NUMDEPARTAMENTO, DESDEPARTAMENTO, CODPAIS) VALUES (90, 1, 'BA', 'BUENOS AIRES', 90) " &
+              "INSERT INTO CIUDAD (CODCIUDAD, CODEMPRESA, NUMCIUDAD, DESCIUDAD, CODDEPARTAMENTO) VALUES (90, 1, 'LP', 'LA PLATA', 90) " &
+              "INSERT INTO ZONA (CODZONA, CODEMPRESA, NUMZONA, DESZONA, CODCIUDAD) VALUES (90, 1, 'ZP', 'ZONA PROVEEDOR', 90)")
+        Using proveedor As New Proveedor
+            proveedor.Show()
+            Alta(proveedor, "P1", "DISTRIBUIDORA SA", Sub()
+                                                         proveedor.TextBox5.Text = "80000001-1"
+                                                         proveedor.ComboBox1.SelectedValue = 90D
+                                                         proveedor.CheckBox1.Checked = True
+                                                     End Sub)
+            Assert.Equal("80000001-1", Valor("SELECT RUC FROM PROVEEDOR WHERE NUMPROVEEDOR = 'P1'"))
+            Assert.Equal(1L, CLng(Valor("SELECT EXENTO FROM PROVEEDOR WHERE NUMPROVEEDOR = 'P1'")))
+            Pulsar(proveedor.cmdPrimero)
+            Assert.Equal("DISTRIBUIDORA SA", proveedor.TextBox2.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ListaDePrecios_TomaLaMonedaYLaListaBase()
+        Valor("INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA) VALUES (1, 1, '1', 'GUARANIES')")
+        Using lista As New TipoListaPrecio
+            lista.Show()
+            Alta(lista, "1", "CONTADO", Sub() lista.ComboBox1.SelectedIndex = 0)
+            Alta(lista, "2", "CREDITO", Sub()
+                                           lista.ComboBox1.SelectedIndex = 0
+                                           lista.ComboBox2.Text = "CONTADO"
+                                           lista.TextBox3.Text = (10.5D).ToString()
+                                       End Sub)
+            Assert.Equal(10.5D, CDec(Valor("SELECT PORCENTAJE FROM TIPOLISTA WHERE NUMLISTA = '2'")))
+            Assert.Equal(CDec(Valor("SELECT CODLISTA FROM TIPOLISTA WHERE NUMLISTA = '1'")), CDec(Valor("SELECT CODLISTABASE FROM TIPOLISTA WHERE NUMLISTA = '2'")))
         End Using
     End Sub
 

@@ -132,14 +132,14 @@ Partial Public Class Vendedor
         End If
         ' The caption is the mode: Modificar sets "&Grabar Mod.".
         If cmdGrabar.Text = "&Grabar" Then
-            If datos.Insertar(0, UsuCodigo, EmpCodigo, TextBox1.Text, TextBox2.Text, TextBox3.Text, Val(ComboBox1.SelectedValue), Val(TextBox4.Text).ToString(Globalization.CultureInfo.InvariantCulture), If(CheckBox1.Checked, 1, 0), If(CheckBox2.Checked, 1, 0)) > 0 Then
+            If datos.Insertar(0, UsuCodigo, EmpCodigo, TextBox1.Text, TextBox2.Text, TextBox3.Text, Val(ComboBox1.SelectedValue), Numero(TextBox4.Text).ToString(Globalization.CultureInfo.InvariantCulture), If(CheckBox1.Checked, 1, 0), If(CheckBox2.Checked, 1, 0)) > 0 Then
                 Mensaje("Registro guardado correctamente")
             Else
                 Mensaje("El registro no se ha guardado")
                 Exit Sub
             End If
         Else
-            If datos.Modificar(Val(TextBox1.Tag), UsuCodigo, TextBox1.Text, TextBox2.Text, TextBox3.Text, Val(ComboBox1.SelectedValue), Val(TextBox4.Text).ToString(Globalization.CultureInfo.InvariantCulture), If(CheckBox1.Checked, 1, 0), If(CheckBox2.Checked, 1, 0), EmpCodigo) Then
+            If datos.Modificar(Val(TextBox1.Tag), UsuCodigo, TextBox1.Text, TextBox2.Text, TextBox3.Text, Val(ComboBox1.SelectedValue), Numero(TextBox4.Text).ToString(Globalization.CultureInfo.InvariantCulture), If(CheckBox1.Checked, 1, 0), If(CheckBox2.Checked, 1, 0), EmpCodigo) Then
                 Mensaje("Registro Modificado")
             Else
                 Mensaje("Registro No se Modifico")
@@ -220,6 +220,15 @@ Partial Public Class Vendedor
             CheckBox2.Checked = Val(fila("PERMITIRCAMBIO").ToString) <> 0
         End If
     End Sub
+
+    ''' <summary>
+    ''' A number as the session's culture shows and types it; empty or not a number is 0.
+    ''' </summary>
+    Private Shared Function Numero(ByVal texto As String) As Decimal
+        Dim valor As Decimal
+        Decimal.TryParse(texto, valor)
+        Return valor
+    End Function
 
     Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles TextBox1.Validated
         ' A new number that the company already has is reported (crear_validated_codigo's message).
