@@ -83,7 +83,7 @@ Public Class ArchivosTests
             Alta(zona, "Z1", "CENTRO", Sub() zona.ComboBox1.SelectedIndex = 0)
             Assert.Equal("CENTRO / PARAGUAY / CENTRAL / LUQUE", Valor("SELECT RTRIM(Z.DESZONA)+' / '+RTRIM(P.DESPAIS)+' / '+RTRIM(D.DESDEPARTAMENTO)+' / '+RTRIM(C.DESCIUDAD) " &
                                                                   "FROM ZONA Z, PAIS P, DEPARTAMENTO D, CIUDAD C WHERE C.CODDEPARTAMENTO = D.CODDEPARTAMENTO AND D.CODPAIS = P.CODPAIS AND Z.CODCIUDAD = C.CODCIUDAD AND Z.CODEMPRESA = 1"))
-            Pulsar(zona.cmdPrimero)
+            Pulsar(zona.cmdUltimo)
             Assert.Equal("Z1", zona.TextBox1.Text)
             Assert.Equal("LUQUE", zona.ComboBox1.Text)
         End Using
@@ -192,6 +192,35 @@ Public Class ArchivosTests
                                        End Sub)
             Assert.Equal(10.5D, CDec(Valor("SELECT PORCENTAJE FROM TIPOLISTA WHERE NUMLISTA = '2'")))
             Assert.Equal(CDec(Valor("SELECT CODLISTA FROM TIPOLISTA WHERE NUMLISTA = '1'")), CDec(Valor("SELECT CODLISTABASE FROM TIPOLISTA WHERE NUMLISTA = '2'")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Cliente_GuardaElClienteConSusDiasDeVisita_YLoMuestra()
+        Valor("INSERT INTO TIPOCLIENTE (CODTIPOCLIENTE, CODEMPRESA, NUMTIPOCLIENTE, DESTIPOCLIENTE) VALUES (70, 1, '70', 'MINORISTA') " &
+              "INSERT INTO TIPOLISTA (CODLISTA, CODEMPRESA, NUMLISTA, DESLISTA) VALUES (70, 1, '70', 'LISTA CLIENTES') " &
+              "INSERT INTO ZONA (CODZONA, CODEMPRESA, NUMZONA, DESZONA) VALUES (70, 1, 'Z70', 'ZONA CLIENTES')")
+        Using cliente As New Cliente
+            cliente.Show()
+            Pulsar(cliente.cmdNuevo)
+            cliente.TextBox1.Text = "C100"
+            cliente.TextBox2.Text = "ANA"
+            cliente.TextBox3.Text = "GONZALEZ"
+            cliente.TextBox5.Text = "1234567-8"
+            ' The codes as their boxes' lookups leave them.
+            cliente.TextBox19.Tag = 70
+            cliente.TextBox6.Tag = 70
+            cliente.TextBox22.Tag = 70
+            cliente.CheckBox6.Checked = True
+            cliente.CheckBox10.Checked = True
+            Pulsar(cliente.cmdGrabar)
+            Assert.Equal("1234567-8", Valor("SELECT RUC FROM CLIENTES WHERE NUMCLIENTE = 'C100'"))
+            Assert.Equal("1000100", Valor("SELECT FRECUENCIA FROM CLIENTES WHERE NUMCLIENTE = 'C100'"))
+            Pulsar(cliente.cmdPrimero)
+            Assert.Equal("GONZALEZ", cliente.TextBox3.Text)
+            Assert.Equal("MINORISTA", cliente.Label74.Text)
+            Assert.True(cliente.CheckBox10.Checked)
+            Assert.False(cliente.CheckBox7.Checked)
         End Using
     End Sub
 

@@ -46,7 +46,7 @@ Partial Class Cliente
         Me.TxtMoneda1 = New TxtMoneda.TxtMoneda(Me.components)
         Me.Label27 = New System.Windows.Forms.Label()
         Me.Label26 = New System.Windows.Forms.Label()
-        Me.TxtConta1 = New TxtConta.TxtConta()
+        Me.TxtConta1 = New TextConta.TxtConta()
         Me.Label16 = New System.Windows.Forms.Label()
         Me.Label31 = New System.Windows.Forms.Label()
         Me.Panel2 = New System.Windows.Forms.Panel()

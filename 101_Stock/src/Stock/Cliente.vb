@@ -95,9 +95,9 @@ Partial Public Class Cliente
         Dim tecla As Short
         tecla = Asc(e.KeyChar)
         '------------------------------------------------------------------------
-        If InStr(StringNumeros, Chr(tecla)) = 0 Then
+        If InStr(NumCadena, Chr(tecla)) = 0 Then
             ' As with the email field, Enter is kept and moves on to TextBox27 only if
-            ' StringNumeros contains Chr(13).
+            ' NumCadena contains Chr(13).
             tecla = 0
         Else
             If tecla = 13 Then

@@ -107,7 +107,10 @@ Partial Public Class Producto
             'Busco el iva predeterminado
             dsiva = sentFuncion.Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", EmpCodigo, "PRIORIDAD")
             TextBox30.DataBindings.Add(New Binding("Text", dsiva, "Table.CODIVA"))
-            ivapredeterminado = sentiva.DsRecorrerDescripcion(Val(TextBox30.Text), EmpCodigo)
+            ' The VAT's row comes as a DataTable of the data class; it is bound as table "Table".
+            Dim tablaIva As DataTable = sentiva.DsRecorrerDescripcion(Val(TextBox30.Text), EmpCodigo).Copy()
+            tablaIva.TableName = "Table"
+            ivapredeterminado = SentTablas.TablaDatos.Conjunto(tablaIva)
             TxtMoneda22.DataBindings.Add(New Binding("Text", ivapredeterminado, "Table.PORCENTAJEIVA"))
 
             ' The binding is only used to fill Text from the first row. It is removed before
