@@ -298,7 +298,7 @@ Partial Public Class GastosCompras
         ' Insert or update is chosen by the button caption. Modificar sets "&Grabar Mod." and
         ' texto() sets "&Grabar", so these strings must match exactly.
         If cmdGrabar.Text = "&Grabar" Then
-            Dim resultado As Integer = sentGastosCompras.Insertar(1, Principal.UsuCodigo, Principal.EmpCodigo, TextBox2.Text, TextBox3.Text)
+            Dim resultado As Integer = sentGastosCompras.Insertar(Principal.UsuCodigo, Principal.EmpCodigo, TextBox2.Text, TextBox3.Text)
             Mensaje("Registro guardado correctamente")
         End If
         ' The update needs both the "&Grabar Mod." caption and estado 2, which Modificar sets

@@ -549,5 +549,9 @@ Partial Public Class Linea
     Private Sub cmdReporte_Click(sender As Object, e As EventArgs) Handles cmdReporte.Click
         InformeLinea()
     End Sub
+
+    Private Sub InformeLinea()
+        VerListado(informe.infLinea(1, "Listado de " & Me.Text))
+    End Sub
 End Class
 End Namespace

@@ -99,7 +99,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub MarcaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MarcaToolStripMenuItem.Click
-        Dim p As New Marca
+        Dim p As New MARCAS
 
         ModuloCodigo = "Marca"
 
@@ -114,7 +114,7 @@ Partial Public Class MDIStock2
         End If
     End Sub
     Private Sub PRODUCTO4ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PRODUCTO4ToolStripMenuItem.Click
-        Dim p As New Colores
+        Dim p As New frmColor
 
         ' The module code comes from PRODUCTO4 rather than a string literal. The access check and
         ' the permission call both use whatever value it holds.

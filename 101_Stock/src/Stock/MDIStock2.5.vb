@@ -106,7 +106,7 @@ Partial Public Class MDIStock2
 
 
     Private Sub GastoDeCompraToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GastoDeCompraToolStripMenuItem.Click
-        Dim frm As New GastoCompra
+        Dim frm As New GastosCompras
         Principal.ModuloCodigo = "Gasto de Compra"
         If sentFuncion.Entrar_OpciondeMenu(Principal.UsuCodigo, Principal.ModuloCodigo, Principal.EmpCodigo, Principal.NumSistemas) = 0 Then
             MsgBox("Acceso Denegado", 16, "Control de Acceso")

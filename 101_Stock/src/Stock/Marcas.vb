@@ -461,5 +461,9 @@ Partial Public Class MARCAS
     Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
     End Sub
 #End Region
+
+    Private Sub infMarcas()
+        VerListado(informe.infMarcas(1, "Listado de Marcas"))
+    End Sub
 End Class
 End Namespace

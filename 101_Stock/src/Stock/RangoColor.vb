@@ -669,5 +669,8 @@ Partial Public Class RangoColor
         End If
 
     End Sub
+    Sub InformeColor()
+        VerListado(informe.infColor(condiciones, "Listado de Colores"))
+    End Sub
 End Class
 End Namespace

@@ -562,5 +562,9 @@ Partial Public Class Rubro
     Private Sub cmdReporte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReporte.Click
         InformeRubro()
     End Sub
+
+    Private Sub InformeRubro()
+        VerListado(informe.infRubro(1, "Listado de " & Me.Text))
+    End Sub
 End Class
 End Namespace

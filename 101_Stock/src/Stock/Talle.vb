@@ -517,5 +517,9 @@ Partial Public Class Talle
     Private Sub cmdReporte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReporte.Click
         InformeTalle()
     End Sub
+
+    Private Sub InformeTalle()
+        VerListado(informe.infTalle(1, "Listado de " & Me.Text))
+    End Sub
 End Class
 End Namespace

@@ -413,7 +413,7 @@ Partial Public Class Vehiculos
         If cmdGrabar.Text = "&Grabar" Then
             ' Insert is keyed by the visible code; the driver and provider go by their internal
             ' keys from Tag.
-            If SentVehiculos.Insertar(TextBox1.Text, TextBox2.Text, TextBox5.Text, TextBox3.Tag, TextBox6.Text, txtTipo.Text, TxtProveedor.Tag, UsuCodigo, EmpCodigo) = True Then
+            If SentVehiculos.Insertar(TextBox1.Text, TextBox2.Text, TextBox5.Text, TextBox3.Tag, TextBox6.Text, UsuCodigo, EmpCodigo, "0", CStr(Val(txtTipo.Text)), CStr(Val(TxtProveedor.Tag)), txtMarca.Text) = True Then
                 Mensaje("Registro guardado correctamente")
             Else
                 Mensaje("El registro no se ha guardado")
@@ -422,7 +422,7 @@ Partial Public Class Vehiculos
         End If
         If cmdGrabar.Text = "&Grabar Mod." Then
             ' Update is keyed by the internal code. Val of an empty TextBox4 gives 0.
-            If SentVehiculos.Modificar(Val(TextBox4.Text), TextBox2.Text, TextBox5.Text, TextBox3.Tag, TextBox6.Text, txtTipo.Text, TxtProveedor.Tag, UsuCodigo, EmpCodigo) = True Then
+            If SentVehiculos.Modificar(Val(TextBox4.Text), TextBox2.Text, TextBox5.Text, TextBox3.Tag, TextBox6.Text, UsuCodigo, EmpCodigo, 0, Val(txtTipo.Text), CStr(Val(TxtProveedor.Tag)), txtMarca.Text) = True Then
                 Mensaje("Registro Modificado")
             Else
                 Mensaje("Registro No se Modifico")
@@ -584,7 +584,7 @@ Partial Public Class Vehiculos
         TextBox5.DataBindings.Clear()
         TextBox6.DataBindings.Clear()
         Label4.DataBindings.Clear()
-
+        MostrarOtros()
 
     End Sub
     ''' <summary>
@@ -614,7 +614,20 @@ Partial Public Class Vehiculos
         TextBox5.DataBindings.Clear()
         TextBox6.DataBindings.Clear()
         Label4.DataBindings.Clear()
+        MostrarOtros()
+    End Sub
 
+    ''' <summary>
+    ''' The type, brand and supplier of the vehicle shown, which Grabar saves with it.
+    ''' </summary>
+    Private Sub MostrarOtros()
+        If DsMover.Tables.Count = 0 OrElse DsMover.Tables(0).Rows.Count = 0 Then Exit Sub
+        Dim fila As DataRow = DsMover.Tables(0).Rows(0)
+        txtTipo.Text = fila("CODTIPOVEHICULO").ToString
+        txtMarca.Text = fila("MARCA").ToString
+        TxtProveedor.Tag = fila("CODPROVEEDOR")
+        TxtProveedor.Text = fila("NUMPROVEEDOR").ToString.Trim
+        lblProveedor.Text = fila("NOMPROVEEDOR").ToString
     End Sub
 
     Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
@@ -871,6 +884,13 @@ Partial Public Class Vehiculos
 
     Private Sub txtTipo_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txtTipo.KeyDown
 
+    End Sub
+
+    ''' <summary>
+    ''' The list of the vehicles; the name is the one the Linea screen's report has.
+    ''' </summary>
+    Private Sub InformeLinea()
+        VerListado(informe.infVehiculo(1, "Listado de Vehiculos"))
     End Sub
 End Class
 End Namespace
