@@ -543,8 +543,8 @@ Public Class Ajustes
                 costo = costo.Replace(",", ".")
 
                 '-----Guardamos datos particulares de la DETALLE  
-                sql = sql & "INSERT INTO AJUSTEDETALLE(CODPRODUCTO, CODAJUSTE, CANTIDADAJUSTE, COSTOPROMEDIO, COSTOULTIMO) " & _
-                       "VALUES (" & ValidarNumero(CStr(detalles.Rows(idDetalle).Item("Codproducto"))) & ", " & cod_Ajuste & ", " & "" & ValidarNumero(cantidad) & ", " & ValidarNumero(costopromedio) & ", " & ValidarNumero(costo) & ") " & _
+                sql = sql & "INSERT INTO AJUSTEDETALLE(CODPRODUCTO, CODAJUSTE, CANTIDADAJUSTE, COSTOPROMEDIO, COSTOULTIMO, LINEANUMERO) " & _
+                       "VALUES (" & ValidarNumero(CStr(detalles.Rows(idDetalle).Item("Codproducto"))) & ", " & cod_Ajuste & ", " & "" & ValidarNumero(cantidad) & ", " & ValidarNumero(costopromedio) & ", " & ValidarNumero(costo) & ", " & idDetalle & ") " & _
                        vbCrLf
 
             Next

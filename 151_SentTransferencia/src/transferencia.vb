@@ -1129,7 +1129,15 @@ Public Class transferencia
 " rtrim(isnull(OT.CODORDENTRANSFER, 0)) as CODORDENTRANSFER, " & vbCrLf &
 " rtrim(isnull(O.NUMORDEN, 0)) as NUMORDEN, rtrim(isnull(CHO.NUMCHOFER, '')) as NUMCHOFER, " & vbCrLf &
 " rtrim(isnull(V.CODCHOFER, 0)) as CODCHOFER, rtrim(isnull(CHO.DESCHOFER, 0)) as DESCHOFER, " & vbCrLf &
-" V.CODUSUARIO, rtrim(U.DESUSUARIO) as DESUSUARIO, CONVERT(VARCHAR(10),CAST(GETDATE()AS DATE),103) AS FECHASERVER  " & vbCrLf &
+" V.CODUSUARIO, rtrim(U.DESUSUARIO) as DESUSUARIO, CONVERT(VARCHAR(10),CAST(GETDATE()AS DATE),103) AS FECHASERVER,  " & vbCrLf &
+" RTRIM(ISNULL(V.MOTTRASLADO, '')) AS mottraslado, RTRIM(ISNULL(V.FECHAEXPEDICION, '')) AS fechaexpedicion, " & vbCrLf &
+" V.CODCIUDAD AS codciudad, RTRIM(ISNULL(CI.NUMCIUDAD, '')) AS numciudad, RTRIM(ISNULL(CI.DESCIUDAD, '')) AS desciudad, " & vbCrLf &
+" V.CODDEPARTAMENTO AS coddepartamento, RTRIM(ISNULL(DP.NUMDEPARTAMENTO, '')) AS numdepartamento, RTRIM(ISNULL(DP.DESDEPARTAMENTO, '')) AS desdepartamento, " & vbCrLf &
+" V.CODCIUDAD1 AS codciudad1, RTRIM(ISNULL(CI1.NUMCIUDAD, '')) AS numciudad1, RTRIM(ISNULL(CI1.DESCIUDAD, '')) AS desciudad1, " & vbCrLf &
+" V.CODDEPARTAMENTO1 AS coddepartamento1, RTRIM(ISNULL(DP1.NUMDEPARTAMENTO, '')) AS numdepartamento1, RTRIM(ISNULL(DP1.DESDEPARTAMENTO, '')) AS desdepartamento1, " & vbCrLf &
+" ISNULL(V.KILOMETRORECO, 0) AS KILOMETRORECO, RTRIM(ISNULL(VE.RUA, '')) AS RUA, RTRIM(ISNULL(VE.DESVEHICULO, '')) AS DESVEHICULO, " & vbCrLf &
+" V.CODCLIENTE, RTRIM(ISNULL(CL.NUMCLIENTE, '')) AS NUMCLIENTE, RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, '')) AS NOMBRECLIENTE, " & vbCrLf &
+" ISNULL(tc.ELECTRONICO, 0) AS electronico " & vbCrLf &
 " from tranferencia v " & vbCrLf &
 " inner join moneda m on v.codmoneda = m.codmoneda " & vbCrLf &
 " inner join sucursal s on v.codsucursal = s.codsucursal " & vbCrLf &
@@ -1139,6 +1147,9 @@ Public Class transferencia
 " left outer join ORDENTRANSFERENCIA O on OT.CODORDENTRANSFER = O.CODORDENTRANSFER " & vbCrLf &
 " left outer join CHOFERES CHO on V.CODCHOFER = CHO.CODCHOFER " & vbCrLf &
 " left outer join VEHICULOS VE on  V.CODVEHICULO = VE.CODVEHICULO  " & vbCrLf &
+" left outer join CIUDAD CI on V.CODCIUDAD = CI.CODCIUDAD left outer join DEPARTAMENTO DP on V.CODDEPARTAMENTO = DP.CODDEPARTAMENTO " & vbCrLf &
+" left outer join CIUDAD CI1 on V.CODCIUDAD1 = CI1.CODCIUDAD left outer join DEPARTAMENTO DP1 on V.CODDEPARTAMENTO1 = DP1.CODDEPARTAMENTO " & vbCrLf &
+" left outer join CLIENTES CL on V.CODCLIENTE = CL.CODCLIENTE " & vbCrLf &
 " inner join USUARIO U on V.CODUSUARIO = U.CODUSUARIO " & vbCrLf &
 " where v.codtransferencia = " & codigo_de_busqueda & vbCrLf &
 " and v.codempresa = " & codigo_empresa & vbCrLf

@@ -469,7 +469,7 @@ Partial Public Class Inventario
 
         BuscadorDialogo.ShowDialog()
         If BuscadorDialogo.DialogResult = Windows.Forms.DialogResult.OK Then
-            Dim ValorRetornado As Funcion.parametros = BuscadorDialogo.ResultadoBusqueda
+            Dim ValorRetornado As parametros = BuscadorDialogo.ResultadoBusqueda
 
             Campo_clave_tablas = ValorRetornado.CodBuscar
         End If
@@ -564,7 +564,7 @@ Partial Public Class Inventario
         BuscadorDialogo.Text = nombre_tabla
         BuscadorDialogo.ShowDialog()
         If BuscadorDialogo.DialogResult = Windows.Forms.DialogResult.OK Then
-            Dim ValorRetornado As Funcion.parametros = BuscadorDialogo.ResultadoBusqueda
+            Dim ValorRetornado As parametros = BuscadorDialogo.ResultadoBusqueda
             TextBox1.Text = ValorRetornado.CodBuscar
             Campo_clave_tablas = ValorRetornado.CodBuscar
         End If

@@ -206,7 +206,7 @@ Partial Public Class Inventario
                 TextBox10.Text = ""
                 TextBox10.Tag = 0
                 TextBox9.Tag = codprod
-                dt = sentInventario.Productos_Datos(codprod, EmpCodigo, TextBox2.Tag, tipocliente, TextBox6.Tag)
+                dt = sentInventario.Productos_Datos(codprod, EmpCodigo, TextBox2.Tag, tipocliente, TextBox6.Tag).Tables(0)
                 TextBox10.Text = dt.Rows(0)("DESPRODUCTO")
                 TextBox10.Tag = dt.Rows(0)("CODMONEDA")
                 TxtMoneda4.Text = dt.Rows(0)("ULTIMOCOSTO")

@@ -69,7 +69,7 @@ Partial Public Class Inventario
             ' instead of the grid.
             If id_producto > 0 Then
                 dtProductos.Rows.Clear()
-                dtProductos = sentInventario.Productos_Datos(id_producto, Principal.EmpCodigo, TextBox2.Tag, tipocliente, TextBox6.Tag)
+                dtProductos = sentInventario.Productos_Datos(id_producto, Principal.EmpCodigo, TextBox2.Tag, tipocliente, TextBox6.Tag).Tables(0)
                 CotizacionMonedaProducto()
 
                 ' Assumes the product query returns at least one row; an empty result throws here.
@@ -209,6 +209,15 @@ Partial Public Class Inventario
             Mensaje("No existen Códigos no ingresados por Archivo...")
         End If
     End Sub
+    ''' <summary>The codes of the file that no active product has, with their quantities.</summary>
+    Private Sub ProductosNoIngresados()
+        Dim texto As String = "Códigos no ingresados:"
+        For Each fila As DataRow In dtNo.Rows
+            texto &= vbNewLine & fila("CODIGO") & "  " & fila("CANTIDAD")
+        Next
+        MsgBox(texto, MsgBoxStyle.Information, "Inventario")
+    End Sub
+
 
     Private Sub TextBox3_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox3.TextChanged
 

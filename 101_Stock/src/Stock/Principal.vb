@@ -48,6 +48,7 @@ Module Principal
     Public nomImpresora As String
     Public IpMaquina As String
     Public IpMaquina2 As String
+    Public IpMaquinaImp, IpMaquinaSuc, PuntoExpedicion As String 'equipo de impresion, sucursal y punto de expedicion (ElriVo.xml)
     Public CodigoBus As String
     Public NumCodigoBus As String
     Public DescripcionBus As String
@@ -406,6 +407,9 @@ Module Principal
                 If selectNodes.Attributes.GetNamedItem("key").Value = "SucursalTimbrado" Then SucursalTimbrado = selectNodes.Attributes.GetNamedItem("value").Value
                 If selectNodes.Attributes.GetNamedItem("key").Value = "CajaTimbrado" Then CajaTimbrado = selectNodes.Attributes.GetNamedItem("value").Value
                 If selectNodes.Attributes.GetNamedItem("key").Value = "Gas" Then GAS = selectNodes.Attributes.GetNamedItem("value").Value
+                If selectNodes.Attributes.GetNamedItem("key").Value = "IpMaquinaImp" Then IpMaquinaImp = selectNodes.Attributes.GetNamedItem("value").Value
+                If selectNodes.Attributes.GetNamedItem("key").Value = "IpMaquinaSuc" Then IpMaquinaSuc = selectNodes.Attributes.GetNamedItem("value").Value
+                If selectNodes.Attributes.GetNamedItem("key").Value = "PuntoExpedicion" Then PuntoExpedicion = selectNodes.Attributes.GetNamedItem("value").Value
             End If
         Next
 

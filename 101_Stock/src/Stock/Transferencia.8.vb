@@ -174,7 +174,7 @@ Partial Public Class Transferencia
                 Dim sCdc As String = TextBox4.Text.Substring(0, 3)
                 ' Sending runs on a thread-pool task, so this function returns before the tax
                 ' service answers.
-                Dim hilo As New Threading.Tasks.Task(Sub() DE.ProcesarDocumentoElectronicoAsincrono(dt, sCdc, TextBox3.Tag))
+                Dim hilo As New Threading.Tasks.Task(Sub() DE.ProcesarDocumentoElectronicoAsincrono(dt, sCdc, TextBox3.Tag, FacturacionElectronica.Ws.TipoProcesado.Normal))
                 hilo.Start()
             Else
                 ' Synchronous mode still runs in a task, so the form is not held while it waits.

@@ -528,5 +528,17 @@ Partial Public Class frmEstadoReparto
     Private Sub cmdReporte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReporte.Click
         InformeLinea()
     End Sub
+
+    Sub InformeLinea()
+        Dim tituloReporte As String = "Listado de Estados de Reparto"
+
+        Ver = New VerInformes
+        reporte = New infLinea
+        reporte.SetDataSource(informe.infEstadoReparto(tituloReporte))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
 End Class
 End Namespace
