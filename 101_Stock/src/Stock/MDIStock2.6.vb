@@ -63,7 +63,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub TransferenciaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TransferenciaToolStripMenuItem.Click
-        Dim sent As New Transferencias
+        Dim sent As New Transferencia
         ModuloCodigo = "Transferencia"
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) <> 0 Then
             If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", sent.cmdAnterior, sent.cmdPrimero, sent.cmdSiguiente, sent.cmdUltimo, sent.cmdEliminar, sent.cmdBuscar, sent.cmdNuevo, sent.cmdModificar, EmpCodigo) Then
