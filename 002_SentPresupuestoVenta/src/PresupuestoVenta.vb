@@ -49,7 +49,7 @@ Public Class PresupuestoVenta
     ''' <param name="modalidad">Pago 0= Credito y 1=/_</param>
     ''' <param name="codigo_ip"> 'Chequea Actualiza el Numero de Comprobante de Cada Facturadot</param>
     ''' <param name="tipoventaneta"> si esta para verificar las vistas del producto segun la linea o si esta sin el control</param>
-    Public Function insertar(ByVal codMoneda As Int64, ByVal codUsuario As Int64, ByVal codEmpresa As Int64, ByVal codSucursal As Integer, ByVal codCliente As Int64, ByVal codComprobante As Integer, ByVal numPresupuesto As String, ByVal fechaPresupuesto As Date, ByVal cotizacion1 As String, ByVal cotizacion2 As String, ByVal total_exenta As String, ByVal total_gravada As String, ByVal total_iva As String, ByVal total_descuento As String, ByVal porcendescuento As String, ByVal codvendedor As Integer, ByVal estado As Integer, ByVal tipoVenta As String, ByVal tipoPrecio As Integer, ByVal detalles As DataTable, ByVal detcobranza As DataTable, ByVal modalidad As String, ByVal codigo_ip As String, ByVal tipoventaneta As Integer, ByVal paraRemision As String, ByVal Conanticipo As Byte, ByVal predeterminado As String, ByVal numcomprobante As String) As Int64
+    Public Function insertar(ByVal codMoneda As Int64, ByVal codUsuario As Int64, ByVal codEmpresa As Int64, ByVal codSucursal As Integer, ByVal codCliente As Int64, ByVal codComprobante As Integer, ByVal numPresupuesto As String, ByVal fechaPresupuesto As Date, ByVal cotizacion1 As String, ByVal cotizacion2 As String, ByVal total_exenta As String, ByVal total_gravada As String, ByVal total_iva As String, ByVal total_descuento As String, ByVal porcendescuento As String, ByVal codvendedor As Integer, ByVal estado As Integer, ByVal tipoVenta As String, ByVal tipoPrecio As Integer, ByVal detalles As DataTable, ByVal detcobranza As DataTable, ByVal modalidad As String, ByVal codigo_ip As String, ByVal tipoventaneta As Integer, ByVal paraRemision As String, ByVal Conanticipo As Byte, Optional ByVal predeterminado As String = "", Optional ByVal numcomprobante As String = "") As Int64
         Dim codigo As Int64
         Dim cmd As New SqlCommand
         ser = New ABD
@@ -352,7 +352,8 @@ Public Class PresupuestoVenta
     Public Function Modificar(ByVal cod_presupuesto As Int64, ByVal codigo_cliente As Int64, ByVal codigo_comprobante As Integer, _
     ByVal numero_presupuesto As String, ByVal fecha_presupuesto As Date, ByVal total_exenta As String, ByVal total_gravada As String, ByVal total_iva As String, _
     ByVal total_descuento As String, ByVal porcendescuento As String, ByVal codvendedor As Integer, ByVal estado As String, ByVal tipoventa As Int64, _
-    ByVal detalles As DataTable, ByVal modalidad As String) As Boolean
+    ByVal detalles As DataTable, ByVal modalidad As String, Optional ByVal tipoventaneta As Integer = 0, Optional ByVal paraRemision As String = "", _
+    Optional ByVal Conanticipo As Byte = 0, Optional ByVal codUsuario As Int64 = 0) As Boolean
         cnn = New SqlConnection
         cnn = ser.Abrir
         Dim cmd As SqlCommand
@@ -407,7 +408,9 @@ Public Class PresupuestoVenta
             ", TOTALGRAVADA = @TOTALGRAVADA" & _
             ", TOTALIVA = @TOTALIVA" & _
             ", TOTALDESCUENTO = @TOTALDESCUENTO" & _
-            ", FECGRA = " & "'" & strFecha & "', CONSULTA= @CONSULTA WHERE CODPRESUPUESTO = " & cod_presupuesto & ""
+            ", FECGRA = " & "'" & strFecha & "', CONSULTA= @CONSULTA" & _
+            ", TIPOVENTANETA = " & tipoventaneta & ", CONREMISION = @CONREMISION, CONANTICIPO = " & Conanticipo & _
+            If(codUsuario = 0, "", ", CODUSUARIO = " & codUsuario) & " WHERE CODPRESUPUESTO = " & cod_presupuesto & ""
             cmd.Parameters.AddWithValue("@NUMPRESUPUESTO", If(numero_presupuesto, ""))
             cmd.Parameters.AddWithValue("@MODALIDADPAGO", If(modalidad, ""))
             cmd.Parameters.AddWithValue("@ESTADO", If(estado, ""))
@@ -416,6 +419,7 @@ Public Class PresupuestoVenta
             cmd.Parameters.AddWithValue("@TOTALIVA", total_iva.Replace(",", "."))
             cmd.Parameters.AddWithValue("@TOTALDESCUENTO", total_descuento.Replace(",", "."))
             cmd.Parameters.AddWithValue("@CONSULTA", If(porcendescuento, ""))
+            cmd.Parameters.AddWithValue("@CONREMISION", If(paraRemision, ""))
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 

@@ -39,7 +39,8 @@ Public Class Presupuesto
                              ByVal total_gravada As String, ByVal total_iva As String, ByVal total_descuento As String,
                              ByVal porcendescuento As String, ByVal codvendedor As Integer, ByVal estado As Integer,
                              tipoPresupuesto As String, ByVal detalles As DataTable,
-                             ByVal modalidad As String, ByVal DirEnvio As String, ByVal codigo_ip As String, ByVal codLista As Long) As Long
+                             ByVal modalidad As String, ByVal DirEnvio As String, ByVal codigo_ip As String, ByVal codLista As Long,
+                             Optional ByVal codFormaCobro As Long = 0) As Long
 
         Dim codigoretorno As Long
         Dim importe, numero As String
@@ -75,14 +76,14 @@ Public Class Presupuesto
                   vbTab + vbTab + "END INSERT INTO PRESUPUESTOVENTAS(CODPRESUPUESTO, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, " + vbCrLf +
                   "CODCLIENTE, CODCOMPROBANTE, NUMPRESUPUESTO, FECHAPRESUPUESTO, PORCENTAJEDESCUENTO, CODVENDEDOR, TIPOVENTA, " + vbCrLf +
                   "COTIZACION1, COTIZACION2, MODALIDADPAGO, " + vbCrLf +
-                  "TOTALEXENTA, TOTALGRAVADA, TOTALIVA, TOTALDESCUENTO, ESTADO, FECGRA, DIRENVIO, CODLISTA) " + vbCrLf +
+                  "TOTALEXENTA, TOTALGRAVADA, TOTALIVA, TOTALDESCUENTO, ESTADO, FECGRA, DIRENVIO, CODLISTA, CODFORMACOBRO) " + vbCrLf +
                   "VALUES (@CODIGO," & codMoneda & ", " & codUsuario & ", " + vbCrLf +
                   "" & codEmpresa & ", " & codSucursal & ", " & codCliente & ", " + vbCrLf +
                   "" & codComprobante & ", @NUMEROCOMPROBANTE, '" & fechaPresupuesto & "', " + vbCrLf +
                   "@PORCENDESCUENTO, " & codvendedor & ", @TIPOVENTA, " + vbCrLf +
                   "@COTIZACION1, @COTIZACION2, @MODALIDAD, " + vbCrLf +
                   "@TOTALEXENTA, @TOTALGRAVADA, @TOTALIVA, " + vbCrLf +
-                  "@TOTALDESCUENTO, " & estado & ", GETDATE(), @DIRENVIO, " & codLista & ") " + vbCrLf +
+                  "@TOTALDESCUENTO, " & estado & ", GETDATE(), @DIRENVIO, " & codLista & ", " & codFormaCobro & ") " + vbCrLf +
                   "UPDATE DETPC SET ULTIMO =  @NUMEROCOMPROBANTE " + vbCrLf +
                   "WHERE IP = @IP AND CODEMPRESA = " & codEmpresa & " " + vbCrLf +
                   "AND CODSUCURSAL = " & codSucursal & " AND CODCOMPROBANTE = " & codComprobante & " " + vbCrLf +

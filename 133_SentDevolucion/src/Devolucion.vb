@@ -277,7 +277,9 @@ Public Class Devolucion
                              ByVal fecha_devolucion As String,
                              ByVal total_devolucion As String,
                              ByVal numdevolucion As String,
-                             ByVal estado As String) As Boolean
+                             ByVal estado As String,
+                             Optional ByVal codVenta As Object = Nothing,
+                             Optional ByVal numVenta As String = "") As Boolean
 
         ser.Abrir(sqlc)
 
@@ -336,7 +338,7 @@ Public Class Devolucion
                                         numdevolucion, funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA",
                                                                                       codigo_moneda, codigo_empresa),
                                         cotizacion1, cotizacion2, fecha_devolucion,
-                                        Now.ToShortDateString, "", total_devolucion, detalles.Rows.Count,
+                                        Now.ToShortDateString, If(numVenta = "", "", "VENTA : " & numVenta), total_devolucion, detalles.Rows.Count,
                                         0, 0, 1, codigo_usuario, codigo_empresa, cmd)
 
             myTrans.Commit()
@@ -699,7 +701,8 @@ Public Class Devolucion
                     " ISNULL(RTRIM(V.NUMVENTA), '') AS NUMVENTA, " &
                     " ISNULL((D.ESTADO), 0) AS ESTADO, " &
                     " ISNULL((D.TIMBRADO), '') AS TIMBRADO, D.OBSERVACION, " &
-                    " ISNULL((D.CODMOTIVOEMISION), 0) AS CODMOTIVOEMISION, ISNULL(ME.NUMMOTIVOEMISION, 0)NUMMOTIVOEMISION, ISNULL(ME.DESMOTIVOEMISION, '') DESMOTIVOEMISION " &
+                    " ISNULL((D.CODMOTIVOEMISION), 0) AS CODMOTIVOEMISION, ISNULL(ME.NUMMOTIVOEMISION, 0)NUMMOTIVOEMISION, ISNULL(ME.DESMOTIVOEMISION, '') DESMOTIVOEMISION, " &
+                    " ISNULL(D.CODSUCURSALCOB, 0) AS CODSUCURSALCOB, ISNULL(RTRIM(SC.NUMSUCURSALCOB), '') AS NUMSUCURSALCOB, ISNULL(RTRIM(SC.DESSUCURSALCOB), '') AS DESSUCURSALCOB " &
                     " FROM DEVOLUCION D INNER JOIN SUCURSAL S ON D.CODSUCURSAL = S.CODSUCURSAL " &
                     " INNER JOIN TIPOCOMPROBANTE TC ON D.CODCOMPROBANTE = TC.CODCOMPROBANTE " &
                           " INNER JOIN CLIENTES CL ON D.CODCLIENTE = CL.CODCLIENTE " &
@@ -708,6 +711,7 @@ Public Class Devolucion
                     " LEFT OUTER JOIN VENTAS V ON D.CODVENTA = V.CODVENTA " &
                     " LEFT OUTER JOIN TIPOCOMPROBANTE T ON V.CODCOMPROBANTE = T.CODCOMPROBANTE " &
                     " LEFT OUTER JOIN MOTIVOEMISION ME ON D.CODMOTIVOEMISION = ME.CODMOTIVOEMISION AND CODTIPOMOTIVO = 5 " &
+                    " LEFT OUTER JOIN SUCURSAL_COB SC ON D.CODSUCURSALCOB = SC.CODSUCURSALCOB " &
                     " WHERE D.CODDEVOLUCION = " & codigo_de_busqueda
 
             cmd.Connection = sqlc

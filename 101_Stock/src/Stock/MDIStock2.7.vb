@@ -110,7 +110,7 @@ Partial Public Class MDIStock2
             End If
         End If
 
-        Dim SentVentsCuotas As New VentasCuotas
+        Dim SentVentsCuotas As New Ventas
 
         ModuloCodigo = "Ventas Cuotas"
         SentVentsCuotas.Tag = 2
@@ -160,7 +160,7 @@ Partial Public Class MDIStock2
             End If
         End If
 
-        Dim SentDevVentas As New Devolucion
+        Dim SentDevVentas As New DevolucionFE
 
 
         ModuloCodigo = "Devolucion"
@@ -295,7 +295,7 @@ Partial Public Class MDIStock2
 #End Region
 #Region "Menú Procesos Administrativos"
     Private Sub ActualizarLimiteDeCreditoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ActualizarLimiteDeCreditoToolStripMenuItem.Click
-        Dim ActLimes As New ActualizarLimiteCredito
+        Dim ActLimes As New ProcesoActualizacionLimiteCredito
         ModuloCodigo = "Actualizar Límite de Crédito"
         Dim entre5 As Long = sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas)
         If entre5 = 0 Then

@@ -48,6 +48,7 @@ Module Principal
     Public nomImpresora As String
     Public IpMaquina As String
     Public IpMaquina2 As String
+    Public IpMaquina3 As String 'punto de emision de los pedidos (ElriVo.xml)
     Public CodigoBus As String
     Public NumCodigoBus As String
     Public DescripcionBus As String
@@ -406,6 +407,7 @@ Module Principal
                 If selectNodes.Attributes.GetNamedItem("key").Value = "SucursalTimbrado" Then SucursalTimbrado = selectNodes.Attributes.GetNamedItem("value").Value
                 If selectNodes.Attributes.GetNamedItem("key").Value = "CajaTimbrado" Then CajaTimbrado = selectNodes.Attributes.GetNamedItem("value").Value
                 If selectNodes.Attributes.GetNamedItem("key").Value = "Gas" Then GAS = selectNodes.Attributes.GetNamedItem("value").Value
+                If selectNodes.Attributes.GetNamedItem("key").Value = "IpMaquina3" Then IpMaquina3 = selectNodes.Attributes.GetNamedItem("value").Value
             End If
         Next
 
