@@ -49,6 +49,7 @@ Module Principal
     Public IpMaquina As String
     Public IpMaquina2 As String
     Public IpMaquinaImp, IpMaquinaSuc, PuntoExpedicion As String 'equipo de impresion, sucursal y punto de expedicion (ElriVo.xml)
+    Public IpMaquina3 As String 'punto de emision de los pedidos (ElriVo.xml)
     Public CodigoBus As String
     Public NumCodigoBus As String
     Public DescripcionBus As String
@@ -410,6 +411,7 @@ Module Principal
                 If selectNodes.Attributes.GetNamedItem("key").Value = "IpMaquinaImp" Then IpMaquinaImp = selectNodes.Attributes.GetNamedItem("value").Value
                 If selectNodes.Attributes.GetNamedItem("key").Value = "IpMaquinaSuc" Then IpMaquinaSuc = selectNodes.Attributes.GetNamedItem("value").Value
                 If selectNodes.Attributes.GetNamedItem("key").Value = "PuntoExpedicion" Then PuntoExpedicion = selectNodes.Attributes.GetNamedItem("value").Value
+                If selectNodes.Attributes.GetNamedItem("key").Value = "IpMaquina3" Then IpMaquina3 = selectNodes.Attributes.GetNamedItem("value").Value
             End If
         Next
 
