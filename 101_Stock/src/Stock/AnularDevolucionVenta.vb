@@ -14,6 +14,14 @@ Partial Public Class AnularDevolucionVenta
 
     Dim color1 As String
     Dim color2 As String
+    ''' <summary>True from Inutilizar Devolucion: an electronic note's number is voided instead of cancelled.</summary>
+    Private ReadOnly inutilizar As Boolean
+
+    Public Sub New(ByVal inutilizar As Boolean)
+        InitializeComponent()
+        Me.inutilizar = inutilizar
+        If inutilizar Then Text = "Inutilizar Devolución por Venta"
+    End Sub
 
     Private Sub ColorChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
 
@@ -367,10 +375,10 @@ Partial Public Class AnularDevolucionVenta
 
         If esElectronico Then
             Dim cdcAnulacion As String = funcion.Descripcion_Tabla("CDC", "DEVOLUCIONDE", "CODDEVOLUCION =" & TextBox4.Tag & " -----", 1, 1)
-            Dim cancelar = Await FacturacionElectronica.Cancelacion.AnularComprobante(
+            Dim cancelar = If(inutilizar, Await InutilizarNumero(), Await FacturacionElectronica.Cancelacion.AnularComprobante(
                     cdcAnulacion, Label7.Text, TextBox2.Tag, TextBox4.Text.Trim().Substring(0, 3),
                     FacturacionElectronica.DevolucionDE.getDatosTabla
-            )
+            ))
             If cancelar = False Then
                 ModuloCodigo = "Anular DE no Aprobado"
                 If funcion.Descripcion_Tabla("ISNULL(UPPER(ESTADOSET_ANULADO),'')", "DEVOLUCIONDE", "CODDEVOLUCION = " & TextBox4.Tag & " ---", TextBox4.Tag, EmpCodigo) <> "APROBADO" Then
@@ -424,6 +432,22 @@ Partial Public Class AnularDevolucionVenta
         frm.Dispose()
         Me.TextBox3.Focus()
     End Sub
+
+    ''' <summary>
+    ''' Voids the note's number with the tax authority, which takes it only for a rejected
+    ''' document; True when it approved.
+    ''' </summary>
+    Private Async Function InutilizarNumero() As Task(Of Boolean)
+        If funcion.Descripcion_Tabla("ISNULL(UPPER(ESTADOSET), '')", "DEVOLUCIONDE", "CODDEVOLUCION = " & Val(TextBox4.Tag) & " ---", 1, 1) <> "RECHAZADO" Then
+            MsgBox("Comprobante no posee estado Rechazado por lo que no se puede inutilizar esta numeración", MsgBoxStyle.Information, "Inutilización")
+            Return False
+        End If
+        Dim numero As String = TextBox4.Text.Trim
+        Return Await New InutilizacionRangoComprobanteDE().InutilizarRangoComprobante(numero.Substring(0, 3), SucCodigo,
+            CInt(Val(funcion.Descripcion_Tabla("TIMBRADO", "DEVOLUCION", "CODDEVOLUCION", Val(TextBox4.Tag), EmpCodigo))), numero.Substring(3, 3), numero.Substring(6), numero.Substring(6),
+            funcion.Descripcion_Tabla("ISNULL(SERIE, '')", "DEVOLUCION", "CODDEVOLUCION", Val(TextBox4.Tag), EmpCodigo), Label7.Text, DevolucionDE.getDatosTabla.codComprobanteSet,
+            CInt(TextBox3.Tag), EmpCodigo, UsuCodigo)
+    End Function
 
 End Class
 End Namespace

@@ -303,9 +303,9 @@ Partial Public Class CierreInventarioParcial
         ' Passes the codes held in the Tags, not the numbers typed, with the bounds in from/to
         ' order for family, line and garment type. The two rates come from the hidden TxtMoneda
         ' boxes.
-        Res = sentInventario.CierreInventarioParcialConAjuste(UsuCodigo, EmpCodigo, TextBox2.Tag, TextBox4.Text, IpMaquina, comprobante_a_considerar, _
-                                                         concepto_ajuste_entrada, concepto_ajuste_salida, CodMoneda, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, _
-                                                         TextBox7.Tag, TextBox8.Tag, TextBox9.Tag, TextBox10.Tag, TextBox11.Tag, TextBox12.Tag)
+        Res = sentInventario.CierreInventarioParcialConAjustes(SucCodigo, UsuCodigo, EmpCodigo, TextBox2.Tag, TextBox4.Text, IpMaquina, comprobante_a_considerar, _
+                                                         concepto_ajuste_entrada, concepto_ajuste_salida, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, _
+                                                         TextBox7.Tag, TextBox8.Tag, TextBox9.Tag, TextBox10.Tag, TextBox11.Tag, TextBox12.Tag, False, CodMoneda)
 
         ' 0 means closed, 1 means the close failed, and 2 means nothing to close. Any other result
         ' ends silently with no message.

@@ -434,6 +434,21 @@ Partial Public Class RangoAntiguedadStock
     End Sub
 
     ''' <summary>
+    ''' Fills Reportes.infAntiguedadStock with the stock's age for the conditions, in the currency
+    ''' chosen at its rate, and shows it in a new viewer.
+    ''' </summary>
+    Private Sub Informe()
+        Ver = New VerInformes
+        reporte = New Reportes.infAntiguedadStock
+        reporte.SetDataSource(Principal.informe.InfAntiguedadStock(TextBox2.Text.Trim, TextBox13.Text.Trim, ComboBox2.Text, TxtMoneda1.ValorDecimal, canDecimales,
+                                                                   CheckedListBox2.SelectedIndex, condiciones, condiciones_sucursal, condiciones_compra))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
+
+    ''' <summary>
     ''' Doubles single quotes so the value stays inside its quoted literal. For example, O'B becomes
     ''' O''B. Nothing becomes an empty string.
     ''' </summary>

@@ -400,6 +400,21 @@ Partial Public Class Verificacion
 
     End Sub
 
+    ''' <summary>
+    ''' Shows the differences of the last preview in the confirmation grid, only to be read.
+    ''' </summary>
+    Private Sub VerConsulta()
+        Dim consulta As New frmConfirmaIntegracion
+        consulta.Text = "Productos"
+        consulta.lblAtencion.Text = "Productos con diferencias de stock"
+        consulta.dgSaldo.CaptionText = "Productos"
+        consulta.MakeStyleSaldo()
+        consulta.dgSaldo.DataSource = dt
+        consulta.cmdCancelar.Visible = False
+        consulta.ShowDialog()
+        consulta.Dispose()
+    End Sub
+
     Private Sub cmdConsulta_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdConsulta.Click
         If dt.Rows.Count > 0 Then
             VerConsulta()
