@@ -5,7 +5,7 @@ Partial Public Class VentasComision
     Private Sub MonedaCotizacion()
         Try
             Dim ds As New DataSet
-            ds = Moneda_Cotizacion(EmpCodigo, TextBox6.Tag, TextBox5.Text)
+            ds = funcion.Moneda_Cotizacion(EmpCodigo, TextBox6.Tag, TextBox5.Text)
             TxtMoneda1.DataBindings.Clear()
             TxtMoneda2.DataBindings.Clear()
             TextBox15.DataBindings.Clear()
@@ -41,7 +41,7 @@ Partial Public Class VentasComision
     Private Sub CotizacionMonedaPrecio(ByVal moneda As Long)
 
         Dim ds As New DataSet
-        ds = Moneda_Cotizacion(EmpCodigo, moneda, TextBox5.Text)
+        ds = funcion.Moneda_Cotizacion(EmpCodigo, moneda, TextBox5.Text)
         TxtMoneda24.DataBindings.Clear()
         TxtMoneda24.DataBindings.Add(New Binding("Text", ds, "Table.Cotizacion1Venta"))
         TxtMoneda24.DataBindings.Clear()
@@ -51,7 +51,7 @@ Partial Public Class VentasComision
     Public Sub CotizacionMonedaProducto()
 
         Dim ds As New DataSet
-        ds = Moneda_Cotizacion(EmpCodigo, TextBox10.Tag, TextBox5.Text)
+        ds = funcion.Moneda_Cotizacion(EmpCodigo, TextBox10.Tag, TextBox5.Text)
         TxtMoneda15.DataBindings.Clear()
         TxtMoneda15.DataBindings.Add(New Binding("Text", ds, "Table.Cotizacion1Venta"))
         TxtMoneda15.DataBindings.Clear()
@@ -61,7 +61,7 @@ Partial Public Class VentasComision
     Public Sub DecimalMoneda()
         ' A currency whose DECIMALES is 0 gets whole amounts in every total field; any other value
         ' uses CANDECIMALESIMPORTE.
-        decimales = Descripcion_Tabla("DECIMALES", "MONEDA", "NUMMONEDA", TextBox6.Text, EmpCodigo)
+        decimales = funcion.Descripcion_Tabla("DECIMALES", "MONEDA", "NUMMONEDA", TextBox6.Text, EmpCodigo)
         If decimales = 0 Then
             canDecimales = 0
         Else
@@ -89,7 +89,7 @@ Partial Public Class VentasComision
 
     End Sub
     Public Sub DecimalCotizacion()
-        If DecimalPrincipal(EmpCodigo) = True Then
+        If funcion.DecimalPrincipal(EmpCodigo) = True Then
             TxtMoneda1.TxtMonedaDecimales = CANDECIMALESIMPORTE
             TxtMoneda2.TxtMonedaDecimales = CANDECIMALESIMPORTE
         Else
@@ -101,7 +101,7 @@ Partial Public Class VentasComision
     Public Sub DecimalCotizacionProducto()
 
         ' The DECIMALES value is used as a Boolean: any nonzero value counts as true.
-        If Descripcion_Tabla("DECIMALES", "MONEDA", "CODMONEDA", TextBox10.Tag, EmpCodigo) Then
+        If funcion.Descripcion_Tabla("DECIMALES", "MONEDA", "CODMONEDA", TextBox10.Tag, EmpCodigo) Then
             TxtMoneda15.TxtMonedaDecimales = CANDECIMALESIMPORTE
             TxtMoneda18.TxtMonedaDecimales = "5"
             TxtMoneda28.TxtMonedaDecimales = CANDECIMALESIMPORTE
@@ -113,7 +113,7 @@ Partial Public Class VentasComision
 
     End Sub
     Public Sub DecimalPrecio(ByVal moneda As Long)
-        If Descripcion_Tabla("DECIMALES", "MONEDA", "CODMONEDA", moneda, EmpCodigo) Then
+        If funcion.Descripcion_Tabla("DECIMALES", "MONEDA", "CODMONEDA", moneda, EmpCodigo) Then
             TxtMoneda24.TxtMonedaDecimales = CANDECIMALESIMPORTE
         Else
             TxtMoneda24.TxtMonedaDecimales = 0
@@ -126,11 +126,11 @@ Partial Public Class VentasComision
             TextBox12.DataBindings.Clear()
             TxtMoneda22.DataBindings.Clear()
             TxtMoneda23.DataBindings.Clear()
-            ds = Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", EmpCodigo, "PRIORIDAD")
+            ds = funcion.Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", EmpCodigo, "PRIORIDAD")
             TextBox12.DataBindings.Add(New Binding("Text", ds, "Table.CODIVA"))
             ' TextBox12 must already be bound, because its text supplies the tax code; Val returns
             ' 0 when the text is empty.
-            dt = DsRecorrerDescripcionVenta(Val(TextBox12.Text), EmpCodigo)
+            dt = sentIva.DsRecorrerDescripcionVenta(Val(TextBox12.Text), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", dt, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", dt, "Table.COHEFICIENTE"))
             TxtMoneda22.DataBindings.Clear()

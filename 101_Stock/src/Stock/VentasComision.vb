@@ -296,5 +296,97 @@ Partial Public Class VentasComision
     Friend WithEvents Label49 As System.Windows.Forms.Label
     Friend WithEvents Label50 As System.Windows.Forms.Label
     Friend WithEvents Button1 As System.Windows.Forms.Button
+
+    ''' <summary>
+    ''' The first due date (TextBox22) and the monthly installments from the customer's days:
+    ''' up to 30 days, or days that are no whole months, give a single due date.
+    ''' </summary>
+    Private Sub PrimerVencimiento()
+        frecuencia = diasVencimiento
+        cantidadcuotas = 0
+        If diasVencimiento > 30 AndAlso diasVencimiento Mod 30 = 0 Then
+            frecuencia = 30
+            cantidadcuotas = diasVencimiento \ 30
+        End If
+        NumericUpDown1.Value = cantidadcuotas
+        TextBox22.Text = CDate(TextBox5.Text).AddDays(frecuencia)
+    End Sub
+
+    ''' <summary>The line picked in the grid (Linea, from 1) back in the entry boxes, to be changed.</summary>
+    Private Sub CargarLinea()
+        TextBox9.Text = detVentas.Rows(Linea - 1)("Codigo")
+        TextBox10.Text = detVentas.Rows(Linea - 1)("Descripcion")
+        TxtMoneda3.Text = detVentas.Rows(Linea - 1)("Cantidad")
+        TxtMoneda4.Text = detVentas.Rows(Linea - 1)("Precioventabruto")
+        TxtMoneda5.Text = detVentas.Rows(Linea - 1)("Exenta")
+        TxtMoneda6.Text = detVentas.Rows(Linea - 1)("Gravada")
+        MakeTotales()
+        TextBox9.Focus()
+        EstadoDetalle = 2
+    End Sub
+
+    Private Sub limpiarDetalle()
+        TextBox9.Text = ""
+        TextBox9.Tag = 0
+        TextBox10.Text = ""
+        TxtMoneda3.Text = ""
+        TxtMoneda4.Text = ""
+        TxtMoneda5.Text = ""
+        TxtMoneda6.Text = ""
+        EstadoDetalle = 0
+    End Sub
+
+    ''' <summary>Asks whether to sell a product without enough stock; the answer (SI/NO) goes to sino.</summary>
+    Private Sub confirmarVentaMercaderiaSinStock()
+        Dim pregunta As New frmMensajeSiNo
+        sino = ""
+        pregunta.Text = "ADVERTENCIA"
+        pregunta.Label35.Text = "ESTE PRODUCTO NO TIENE SUFICIENTE STOCK "
+        pregunta.Label1.Text = "DESEA FACTURAR DE TODOS MODOS? "
+        pregunta.ShowDialog()
+        sino = pregunta.TextBox19.Text.Trim.ToUpper
+        pregunta.Dispose()
+    End Sub
+
+    ''' <summary>The header of the sale found (its code) in the boxes of the screen.</summary>
+    Private Sub AsignarDataBindsBuscar(ByVal codigo As Long)
+        dsMoverVentas = sentVentas.dsRecorrerDescripcion(codigo, EmpCodigo)
+        Dim campos As New Dictionary(Of Control, String) From {
+            {TextBox2, "NUMCLIENTE"}, {Label19, "NOMBRECLIENTE"}, {TextBox3, "NUMTIPOCOMPRO"}, {Label20, "DESCOMPROBANTE"}, {TextBox4, "NUMVENTA"},
+            {TextBox5, "FECHAVENTA"}, {TextBox6, "NUMMONEDA"}, {Label21, "DESMONEDA"}, {TextBox7, "NUMVENDEDOR"}, {Label29, "DESVENDEDOR"}, {TextBox8, "ESTADO"},
+            {TxtMoneda1, "COTIZACION1"}, {TxtMoneda2, "COTIZACION2"}, {TxtMoneda7, "TOTALEXENTA"}, {TxtMoneda8, "TOTALGRAVADA"}, {TxtMoneda10, "TOTALDESCUENTO"},
+            {TxtMoneda11, "TOTALIVA"}}
+        For Each campo In campos
+            campo.Key.DataBindings.Clear()
+            campo.Key.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table." & campo.Value))
+        Next
+        TextBox2.Tag = dsMoverVentas.Tables(0).Rows(0)("CODCLIENTE")
+        TextBox3.Tag = dsMoverVentas.Tables(0).Rows(0)("CODCOMPROBANTE")
+        TextBox6.Tag = dsMoverVentas.Tables(0).Rows(0)("CODMONEDA")
+    End Sub
+
+    ''' <summary>The lines of the sale in TextBox1 in the grid.</summary>
+    Public Sub CargarDetalle()
+        limpiarDetalle()
+        detVentas = sentVentas.DsRecorrerDetalle(CLng(Val(TextBox1.Text)), 0).Copy()
+        dgDetalle.DataSource = detVentas
+    End Sub
+
+    ''' <summary>
+    ''' The customer's open balance and post-dated cheques (SentSaldoCliente) against its credit
+    ''' limit: what is left of it (TxtMoneda25) and the cheques (TxtMoneda35).
+    ''' </summary>
+    Private Sub saldocliente()
+        totalsaldo = 0
+        totalcheques = 0
+        dr = SentSaldoCliente.SaldoCliente(TextBox2.Tag, EmpCodigo, TextBox5.Text)
+        Do While dr.Read
+            totalsaldo += dr("saldocliente")
+            totalcheques += dr("saldocheque")
+        Loop
+        dr.Close()
+        TxtMoneda25.TextoSQL(LimiteCredito - totalsaldo - totalcheques)
+        TxtMoneda35.TextoSQL(totalcheques)
+    End Sub
 End Class
 End Namespace
