@@ -893,6 +893,23 @@ Partial Public Class ControlCargaAjustes
             an()
         End If
     End Sub
+    ''' <summary>
+    ''' Shows the adjustments of the ranges (condiciones, built by ArmarCondicion) in the report
+    ''' currency, valued at the average cost when Promedio is checked, else at the last cost.
+    ''' </summary>
+    Private Sub an()
+        Dim costoPromedio As Byte
+        If CheckBox2.Checked = True Then costoPromedio = 1 Else costoPromedio = 0
+
+        Ver = New VerInformes
+        reporte = New Reportes.infControlCargaAjustes
+        reporte.SetDataSource(informe.InfControlCargaAjustes(TextBox5.Tag, Label3.Text, TxtMoneda1.Text, canDecimales, TextBox15.Text, TextBox16.Text,
+                                                             Label18.Text, Label30.Text, condiciones, costoPromedio))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
     Private Sub ArmarCondicion()
         condiciones = ""
         If Not CheckBox3.Checked Then

@@ -560,6 +560,45 @@ Partial Public Class ControlCargaCompras2
         End If
     End Sub
 
+    Private condiciones As String = ""
+    Private condiciones2 As String = ""
+    Private canDecimales As Integer
+
+    Private Sub ControlCargaCompras2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Principal.AsignarEventos(Me)
+        cargarcombobox1()
+        cargarcombobox2()
+        cargarcombobox3()
+        cargarcombobox4()
+        Limpiar()
+    End Sub
+
+    ''' <summary>Empties the ranges, dates the report today and loads the default currency and its rate.</summary>
+    Private Sub Limpiar()
+        For Each caja As Control In {txtNumSucursalDesde, txtNumSucursalHasta, TextBox13, TextBox14, TextBox5, TextBox6, TextBox7, TextBox8, TextBox9, TextBox10,
+                                     TextBox1, TextBox2, TextBox11, TextBox12, lblDescripSucursalDesde, lblDescripSucursalHasta, Label29, Label28, Label20, Label32,
+                                     Label16, Label15, Label22, Label34, Fecha1}
+            caja.Text = ""
+        Next
+        Fecha2.Text = Today.ToShortDateString
+        RadioButton3.Checked = True
+        FlatRadioButton1.Checked = True
+        RadioButton1.Checked = True
+        RadioButton5.Checked = True
+        MonedaPredeterminada()
+    End Sub
+
+    Private Sub cmdLimpiar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdLimpiar.Click
+        Limpiar()
+    End Sub
+
+    Private Sub cmdMostrar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdMostrar.Click
+        If Validaciones() Then
+            ArmarCondicion()
+            ControlCargaCompras()
+        End If
+    End Sub
+
     Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
     Friend WithEvents Fecha1 As Fecha.Fecha
     Friend WithEvents Fecha2 As Fecha.Fecha

@@ -708,6 +708,20 @@ Partial Public Class ControlCargaInventario
             ap()
         End If
     End Sub
+    ''' <summary>
+    ''' Shows the inventory counts of the ranges (condiciones, built by ArmarCondicion) in the
+    ''' report currency.
+    ''' </summary>
+    Private Sub ap()
+        Ver = New VerInformes
+        reporte = New Reportes.infControlCargaInventario
+        reporte.SetDataSource(informe.InfControlCargaInventario(TextBox13.Tag, Label9.Text, TxtMoneda1.Text, canDecimales, TextBox15.Text, TextBox16.Text,
+                                                                Label18.Text, Label30.Text, condiciones))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
 
     Private Sub ArmarCondicion()
         condiciones = ""

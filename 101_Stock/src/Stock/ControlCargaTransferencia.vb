@@ -539,6 +539,26 @@ Partial Public Class ControlCargaTransferencia
             Call aq()
         End If
     End Sub
+    ''' <summary>
+    ''' Shows the transfers of the ranges (condiciones, built by ArmarCondicion) in the report
+    ''' currency, at the average cost when Promedio is checked, else at the last cost; one row a
+    ''' transfer when Resumen is checked.
+    ''' </summary>
+    Private Sub aq()
+        Dim costoPromedio As Byte
+        Dim resumen As Byte
+        If CheckBox2.Checked = True Then costoPromedio = 1 Else costoPromedio = 0
+        If CheckBox6.Checked = True Then resumen = 1 Else resumen = 0
+
+        Ver = New VerInformes
+        reporte = New Reportes.infControlCargaTransferencias
+        reporte.SetDataSource(informe.InfControlCargaTransferencias(TextBox13.Tag, Label9.Text, TxtMoneda1.Text, canDecimales, TextBox15.Text, TextBox16.Text,
+                                                                    Label18.Text, Label30.Text, condiciones, costoPromedio, resumen))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
 
     Private Sub ArmarCondicion()
         condiciones = ""

@@ -656,6 +656,19 @@ Partial Public Class FichaArticulo
         End If
 
     End Sub
+    ''' <summary>
+    ''' Shows every movement of the products of the ranges (condiciones) between the dates of
+    ''' TextBox15 and TextBox16.
+    ''' </summary>
+    Private Sub am()
+        Ver = New VerInformes
+        reporte = New Reportes.infFichaArticulo
+        reporte.SetDataSource(informe.InfFichaArticulo(Label6.Text, Label7.Text, TextBox15.Text.Trim, TextBox16.Text.Trim, condiciones, orden))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
     Private Sub ArmarCondicion()
 
         condiciones = ""

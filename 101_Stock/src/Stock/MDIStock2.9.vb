@@ -51,9 +51,9 @@ Partial Public Class MDIStock2
     ''' pattern has to be repeated in every handler of this class.
     ''' </summary>
     Private Sub ListaDePreciosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ListaDePreciosToolStripMenuItem.Click
-        Dim f As ListaPrecios
+        Dim f As ListaPreciosVenta
 
-        f = New ListaPrecios
+        f = New ListaPreciosVenta
         ModuloCodigo = "Listado de Precios"
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
@@ -67,9 +67,9 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub ExistenciaDeProductosPorSucursalToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExistenciaDeProductosPorSucursalToolStripMenuItem.Click
-        Dim f As RangoProductoPorSucursal
+        Dim f As RangoProductoPorSucursalDep
 
-        f = New RangoProductoPorSucursal
+        f = New RangoProductoPorSucursalDep
         ModuloCodigo = "Existencia de Productos por Sucursal"
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
@@ -131,9 +131,9 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub MovimientoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MovimientoToolStripMenuItem.Click
-        Dim f As MovimientoAjuste
+        Dim f As RangoMovimientoAjustes
 
-        f = New MovimientoAjuste
+        f = New RangoMovimientoAjustes
         ModuloCodigo = "Movimiento de Productos en Ajustes"
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
@@ -198,9 +198,9 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub MovimientoToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles MovimientoToolStripMenuItem1.Click
-        Dim f As MovimientoInventario
+        Dim f As RangoMovimientoInventario
 
-        f = New MovimientoInventario
+        f = New RangoMovimientoInventario
         ModuloCodigo = "Movimiento de Productos en Inventario"
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
@@ -214,9 +214,9 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub DiferenciaDeInventarioToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DiferenciaDeInventarioToolStripMenuItem.Click
-        Dim f As RangoDiferenciaInventario
+        Dim f As RangoAjusteInventario
 
-        f = New RangoDiferenciaInventario
+        f = New RangoAjusteInventario
         ' This report shares the "Control de Carga de Inventario" module code with the inventory
         ' load control option, so permissions on that module govern this report too.
         ModuloCodigo = "Control de Carga de Inventario"
@@ -232,9 +232,9 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub CargaToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles CargaToolStripMenuItem2.Click
-        Dim f As ControlCargaTransferencias
+        Dim f As ControlCargaTransferencia
 
-        f = New ControlCargaTransferencias
+        f = New ControlCargaTransferencia
         ModuloCodigo = "Control de Carga de Transferencias"
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
@@ -248,9 +248,9 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub MovimientoToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles MovimientoToolStripMenuItem2.Click
-        Dim f As MovimientoTransferencia
+        Dim f As MovimientoTransferenciasCheck
 
-        f = New MovimientoTransferencia
+        f = New MovimientoTransferenciasCheck
         ModuloCodigo = "Movimiento de Productos en Transferencia"
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
@@ -282,9 +282,9 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub OrdenDeCompraToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OrdenDeCompraToolStripMenuItem.Click
-        Dim f As ControlCargaOrden
+        Dim f As RangoControlCargaOrdenesCompra
 
-        f = New ControlCargaOrden
+        f = New RangoControlCargaOrdenesCompra
         ModuloCodigo = "Control de Carga de Orden"
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
@@ -298,9 +298,9 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub MovimientoToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles MovimientoToolStripMenuItem3.Click
-        Dim f As MovimientoOrden
+        Dim f As RangoMovimientoOrdenCompra
 
-        f = New MovimientoOrden
+        f = New RangoMovimientoOrdenCompra
         ModuloCodigo = "Movimiento Orden de Compra"
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
@@ -314,9 +314,9 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub CargaToolStripMenuItem4_Click(sender As Object, e As EventArgs) Handles CargaToolStripMenuItem4.Click
-        Dim f As ControlCargaCompras
+        Dim f As ControlCargaCompras2
 
-        f = New ControlCargaCompras
+        f = New ControlCargaCompras2
         ModuloCodigo = "Control de Carga de Compras"
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
@@ -346,9 +346,9 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub ResumenPorComprobanteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ResumenPorComprobanteToolStripMenuItem.Click
-        Dim f As RangoResumenIVACompra
+        Dim f As RangoComprasIVA
 
-        f = New RangoResumenIVACompra
+        f = New RangoComprasIVA
         ' This handler and the purchase account summary below both use "Resumen de Compras", so
         ' one permission entry controls both reports.
         ModuloCodigo = "Resumen de Compras"

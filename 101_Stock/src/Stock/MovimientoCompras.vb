@@ -746,6 +746,19 @@ Partial Public Class MovimientoCompras
         End If
     End Sub
     ''' <summary>
+    ''' Shows the purchase lines of the ranges (condiciones) in the report currency, in the order
+    ''' that ArmarOrden built.
+    ''' </summary>
+    Private Sub infMovimientoCompras()
+        Ver = New VerInformes
+        reporte = New Reportes.infMovimientoCompras
+        reporte.SetDataSource(informe.InfMovimientoCompras(TextBox13.Tag, Label9.Text, TxtMoneda1.Text, canDecimales, TextBox15.Text, TextBox16.Text, condiciones, orden))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
+    ''' <summary>
     ''' Doubles single quotes so the value stays inside its SQL literal, e.g. AB'C becomes 'AB''C'.
     ''' </summary>
     Private Function EscaparComillas(ByVal valor As String) As String

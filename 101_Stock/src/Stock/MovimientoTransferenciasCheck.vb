@@ -558,6 +558,19 @@ Partial Public Class MovimientoTransferenciasCheck
             MovimientoAjustes()
         End If
     End Sub
+    ''' <summary>
+    ''' Shows the transfer lines of the ranges (condiciones, checked or not as CheckBox3 says) in the
+    ''' currency of ComboBox7, at its last rate, in the order that ArmarOrden built.
+    ''' </summary>
+    Public Sub MovimientoAjustes()
+        Ver = New VerInformes
+        reporte = New Reportes.infMovimientoTransferencias
+        reporte.SetDataSource(informe.InfMovimientoTransferencias(moneda_informe, ComboBox7.Text, "", CANDECIMALESIMPORTE, TextBox15.Text, TextBox16.Text, condiciones, orden))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
     Private Sub ArmarCondicion()
         condiciones = ""
         ' Branch ranges come from TextBox1/TextBox2 and TextBox7/TextBox8, and the date range from

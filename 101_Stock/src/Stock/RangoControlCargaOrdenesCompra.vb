@@ -778,6 +778,19 @@ Partial Public Class RangoControlCargaOrdenesCompra
             OrdenesCompra()
         End If
     End Sub
+    ''' <summary>
+    ''' Shows the purchase orders of the ranges (condiciones, the state of ComboBox3 included) in the
+    ''' report currency, with the order of ComboBox1.
+    ''' </summary>
+    Private Sub OrdenesCompra()
+        Ver = New VerInformes
+        reporte = New Reportes.infControlCargaOrdenesCompra
+        reporte.SetDataSource(informe.InfControlCargaOrdenesCompra(TextBox13.Tag, Label9.Text, TxtMoneda1.Text, canDecimales, TextBox15.Text, TextBox16.Text, condiciones, orden))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
 
     Private Sub ArmarCondicion()
         ' Reset on every run so clauses from an earlier click are not carried over.

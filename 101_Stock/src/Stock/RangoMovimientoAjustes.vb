@@ -554,6 +554,20 @@ Partial Public Class RangoMovimientoAjustes
             MovimientoAjustes()
         End If
     End Sub
+    ''' <summary>
+    ''' Shows the adjustment lines of the ranges (condiciones) in the currency of ComboBox7, in the
+    ''' order that ArmarOrden built; ajusdes and ajushas name the kinds shown.
+    ''' </summary>
+    Public Sub MovimientoAjustes()
+        Ver = New VerInformes
+        reporte = New Reportes.infMovimientoAjustes
+        reporte.SetDataSource(informe.InfMovimientoAjustes(moneda_informe, ComboBox7.Text, TxtMoneda1.Text, canDecimales, TextBox15.Text, TextBox16.Text,
+                                                           ajusdes, ajushas, condiciones, orden))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
     Private Sub cmdLimpiar1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLimpiar1.Click
         ComboBox1.SelectedIndex = -1
         ComboBox1.Focus()

@@ -609,6 +609,19 @@ Partial Public Class RangoMovimientoInventario
             MovimientoAjustes()
         End If
     End Sub
+    ''' <summary>
+    ''' Shows the count lines of the ranges (condiciones) in the report currency, in the order that
+    ''' ArmarOrden built.
+    ''' </summary>
+    Public Sub MovimientoAjustes()
+        Ver = New VerInformes
+        reporte = New Reportes.infMovimientoInventario
+        reporte.SetDataSource(informe.InfMovimientoInventario(TextBox13.Tag, Label9.Text, TxtMoneda1.Text, canDecimales, TextBox15.Text, TextBox16.Text, condiciones, orden))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
     Private Sub ArmarCondicion()
         condiciones = ""
         If CheckBox3.Checked = False Then

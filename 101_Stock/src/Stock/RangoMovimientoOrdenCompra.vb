@@ -640,6 +640,19 @@ Partial Public Class RangoMovimientoOrdenCompra
             ControlOrdenCompras()
         End If
     End Sub
+    ''' <summary>
+    ''' Shows the purchase order lines of the ranges (condiciones, the state of ComboBox3 included)
+    ''' by product in the report currency.
+    ''' </summary>
+    Private Sub ControlOrdenCompras()
+        Ver = New VerInformes
+        reporte = New Reportes.infMovimientoOrdenCompra
+        reporte.SetDataSource(informe.InfMovimientoOrdenCompra(TextBox13.Tag, Label9.Text, TxtMoneda1.Text, canDecimales, TextBox15.Text, TextBox16.Text, condiciones, orden))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
 
     ''' <summary>
     ''' Doubles single quotes so that a value like AB'C becomes AB''C inside the quoted SQL literal.

@@ -61,6 +61,35 @@ Partial Class StockValorizado
     Friend WithEvents TextBox17 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox18 As System.Windows.Forms.TextBox
 
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents TextBox19 As System.Windows.Forms.TextBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda1 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtConta2 As TxtConta.TxtConta
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents FlatComboBox3 As vbWindowsUI.FlatComboBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButton3 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton4 As System.Windows.Forms.RadioButton
+    Friend WithEvents Tool1 As System.Windows.Forms.ToolTip
+    Private components As System.ComponentModel.IContainer
+
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.Label15 = New Label()
         Me.Label14 = New Label()
@@ -119,6 +148,34 @@ Partial Class StockValorizado
         Me.TextBox16 = New System.Windows.Forms.TextBox()
         Me.TextBox17 = New System.Windows.Forms.TextBox()
         Me.TextBox18 = New System.Windows.Forms.TextBox()
+        Me.components = New System.ComponentModel.Container()
+        Me.Label17 = New System.Windows.Forms.Label()
+        Me.Label19 = New System.Windows.Forms.Label()
+        Me.Label16 = New System.Windows.Forms.Label()
+        Me.Label30 = New System.Windows.Forms.Label()
+        Me.Label31 = New System.Windows.Forms.Label()
+        Me.Label32 = New System.Windows.Forms.Label()
+        Me.Label33 = New System.Windows.Forms.Label()
+        Me.Label34 = New System.Windows.Forms.Label()
+        Me.Label35 = New System.Windows.Forms.Label()
+        Me.Label36 = New System.Windows.Forms.Label()
+        Me.Label37 = New System.Windows.Forms.Label()
+        Me.Label40 = New System.Windows.Forms.Label()
+        Me.Label42 = New System.Windows.Forms.Label()
+        Me.Label43 = New System.Windows.Forms.Label()
+        Me.Label44 = New System.Windows.Forms.Label()
+        Me.Label41 = New System.Windows.Forms.Label()
+        Me.Label38 = New System.Windows.Forms.Label()
+        Me.TextBox19 = New System.Windows.Forms.TextBox()
+        Me.Label39 = New System.Windows.Forms.Label()
+        Me.TxtMoneda1 = New TxtMoneda.TxtMoneda()
+        Me.TxtConta2 = New TxtConta.TxtConta()
+        Me.Label45 = New System.Windows.Forms.Label()
+        Me.FlatComboBox3 = New vbWindowsUI.FlatComboBox()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.RadioButton3 = New System.Windows.Forms.RadioButton()
+        Me.RadioButton4 = New System.Windows.Forms.RadioButton()
+        Me.Tool1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.SuspendLayout()
         '
         'Label15
@@ -553,9 +610,193 @@ Partial Class StockValorizado
         Me.TextBox18.Size = New System.Drawing.Size(120, 22)
         Me.TextBox18.TabIndex = 56
         '
+        'Label17
+        '
+        Me.Label17.Location = New System.Drawing.Point(12, 292)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(120, 22)
+        Me.Label17.TabIndex = 57
+        '
+        'Label19
+        '
+        Me.Label19.Location = New System.Drawing.Point(142, 292)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Size = New System.Drawing.Size(120, 22)
+        Me.Label19.TabIndex = 58
+        '
+        'Label16
+        '
+        Me.Label16.Location = New System.Drawing.Point(272, 292)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(120, 22)
+        Me.Label16.TabIndex = 59
+        '
+        'Label30
+        '
+        Me.Label30.Location = New System.Drawing.Point(402, 292)
+        Me.Label30.Name = "Label30"
+        Me.Label30.Size = New System.Drawing.Size(120, 22)
+        Me.Label30.TabIndex = 60
+        '
+        'Label31
+        '
+        Me.Label31.Location = New System.Drawing.Point(532, 292)
+        Me.Label31.Name = "Label31"
+        Me.Label31.Size = New System.Drawing.Size(120, 22)
+        Me.Label31.TabIndex = 61
+        '
+        'Label32
+        '
+        Me.Label32.Location = New System.Drawing.Point(662, 292)
+        Me.Label32.Name = "Label32"
+        Me.Label32.Size = New System.Drawing.Size(120, 22)
+        Me.Label32.TabIndex = 62
+        '
+        'Label33
+        '
+        Me.Label33.Location = New System.Drawing.Point(12, 320)
+        Me.Label33.Name = "Label33"
+        Me.Label33.Size = New System.Drawing.Size(120, 22)
+        Me.Label33.TabIndex = 63
+        '
+        'Label34
+        '
+        Me.Label34.Location = New System.Drawing.Point(142, 320)
+        Me.Label34.Name = "Label34"
+        Me.Label34.Size = New System.Drawing.Size(120, 22)
+        Me.Label34.TabIndex = 64
+        '
+        'Label35
+        '
+        Me.Label35.Location = New System.Drawing.Point(272, 320)
+        Me.Label35.Name = "Label35"
+        Me.Label35.Size = New System.Drawing.Size(120, 22)
+        Me.Label35.TabIndex = 65
+        '
+        'Label36
+        '
+        Me.Label36.Location = New System.Drawing.Point(402, 320)
+        Me.Label36.Name = "Label36"
+        Me.Label36.Size = New System.Drawing.Size(120, 22)
+        Me.Label36.TabIndex = 66
+        '
+        'Label37
+        '
+        Me.Label37.Location = New System.Drawing.Point(532, 320)
+        Me.Label37.Name = "Label37"
+        Me.Label37.Size = New System.Drawing.Size(120, 22)
+        Me.Label37.TabIndex = 67
+        '
+        'Label40
+        '
+        Me.Label40.Location = New System.Drawing.Point(662, 320)
+        Me.Label40.Name = "Label40"
+        Me.Label40.Size = New System.Drawing.Size(120, 22)
+        Me.Label40.TabIndex = 68
+        '
+        'Label42
+        '
+        Me.Label42.Location = New System.Drawing.Point(12, 348)
+        Me.Label42.Name = "Label42"
+        Me.Label42.Size = New System.Drawing.Size(120, 22)
+        Me.Label42.TabIndex = 69
+        '
+        'Label43
+        '
+        Me.Label43.Location = New System.Drawing.Point(142, 348)
+        Me.Label43.Name = "Label43"
+        Me.Label43.Size = New System.Drawing.Size(120, 22)
+        Me.Label43.TabIndex = 70
+        '
+        'Label44
+        '
+        Me.Label44.Location = New System.Drawing.Point(272, 348)
+        Me.Label44.Name = "Label44"
+        Me.Label44.Size = New System.Drawing.Size(120, 22)
+        Me.Label44.TabIndex = 71
+        '
+        'Label41
+        '
+        Me.Label41.Location = New System.Drawing.Point(402, 348)
+        Me.Label41.Name = "Label41"
+        Me.Label41.Size = New System.Drawing.Size(120, 22)
+        Me.Label41.TabIndex = 72
+        '
+        'Label38
+        '
+        Me.Label38.Location = New System.Drawing.Point(532, 348)
+        Me.Label38.Name = "Label38"
+        Me.Label38.Size = New System.Drawing.Size(120, 22)
+        Me.Label38.TabIndex = 73
+        '
+        'TextBox19
+        '
+        Me.TextBox19.Location = New System.Drawing.Point(662, 348)
+        Me.TextBox19.Name = "TextBox19"
+        Me.TextBox19.Size = New System.Drawing.Size(120, 22)
+        Me.TextBox19.TabIndex = 74
+        '
+        'Label39
+        '
+        Me.Label39.Location = New System.Drawing.Point(12, 376)
+        Me.Label39.Name = "Label39"
+        Me.Label39.Size = New System.Drawing.Size(120, 22)
+        Me.Label39.TabIndex = 75
+        '
+        'TxtMoneda1
+        '
+        Me.TxtMoneda1.Location = New System.Drawing.Point(142, 376)
+        Me.TxtMoneda1.Name = "TxtMoneda1"
+        Me.TxtMoneda1.Size = New System.Drawing.Size(120, 22)
+        Me.TxtMoneda1.TabIndex = 76
+        '
+        'TxtConta2
+        '
+        Me.TxtConta2.Location = New System.Drawing.Point(272, 376)
+        Me.TxtConta2.Name = "TxtConta2"
+        Me.TxtConta2.Size = New System.Drawing.Size(120, 22)
+        Me.TxtConta2.TabIndex = 77
+        '
+        'Label45
+        '
+        Me.Label45.Location = New System.Drawing.Point(402, 376)
+        Me.Label45.Name = "Label45"
+        Me.Label45.Size = New System.Drawing.Size(120, 22)
+        Me.Label45.TabIndex = 78
+        '
+        'FlatComboBox3
+        '
+        Me.FlatComboBox3.Location = New System.Drawing.Point(532, 376)
+        Me.FlatComboBox3.Name = "FlatComboBox3"
+        Me.FlatComboBox3.Size = New System.Drawing.Size(120, 22)
+        Me.FlatComboBox3.TabIndex = 79
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Location = New System.Drawing.Point(662, 376)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(120, 44)
+        Me.GroupBox1.TabIndex = 80
+        '
+        'RadioButton3
+        '
+        Me.RadioButton3.Location = New System.Drawing.Point(4, 2)
+        Me.RadioButton3.Name = "RadioButton3"
+        Me.RadioButton3.Size = New System.Drawing.Size(112, 20)
+        Me.RadioButton3.TabIndex = 0
+        Me.GroupBox1.Controls.Add(Me.RadioButton3)
+        '
+        'RadioButton4
+        '
+        Me.RadioButton4.Location = New System.Drawing.Point(4, 22)
+        Me.RadioButton4.Name = "RadioButton4"
+        Me.RadioButton4.Size = New System.Drawing.Size(112, 20)
+        Me.RadioButton4.TabIndex = 1
+        Me.GroupBox1.Controls.Add(Me.RadioButton4)
+        '
         'stockvalorizado
         '
-        Me.ClientSize = New System.Drawing.Size(792, 304)
+        Me.ClientSize = New System.Drawing.Size(792, 420)
         Me.Controls.Add(Me.Label15)
         Me.Controls.Add(Me.Label14)
         Me.Controls.Add(Me.Label13)
@@ -613,6 +854,30 @@ Partial Class StockValorizado
         Me.Controls.Add(Me.TextBox16)
         Me.Controls.Add(Me.TextBox17)
         Me.Controls.Add(Me.TextBox18)
+        Me.Controls.Add(Me.Label17)
+        Me.Controls.Add(Me.Label19)
+        Me.Controls.Add(Me.Label16)
+        Me.Controls.Add(Me.Label30)
+        Me.Controls.Add(Me.Label31)
+        Me.Controls.Add(Me.Label32)
+        Me.Controls.Add(Me.Label33)
+        Me.Controls.Add(Me.Label34)
+        Me.Controls.Add(Me.Label35)
+        Me.Controls.Add(Me.Label36)
+        Me.Controls.Add(Me.Label37)
+        Me.Controls.Add(Me.Label40)
+        Me.Controls.Add(Me.Label42)
+        Me.Controls.Add(Me.Label43)
+        Me.Controls.Add(Me.Label44)
+        Me.Controls.Add(Me.Label41)
+        Me.Controls.Add(Me.Label38)
+        Me.Controls.Add(Me.TextBox19)
+        Me.Controls.Add(Me.Label39)
+        Me.Controls.Add(Me.TxtMoneda1)
+        Me.Controls.Add(Me.TxtConta2)
+        Me.Controls.Add(Me.Label45)
+        Me.Controls.Add(Me.FlatComboBox3)
+        Me.Controls.Add(Me.GroupBox1)
         Me.Name = "StockValorizado"
         Me.Text = "StockValorizado"
         Me.ResumeLayout(False)

@@ -814,5 +814,101 @@ Partial Public Class StockValorizado
     End Sub
 #End Region
 
+#Region "Informe"
+
+    Private Color1 As String
+    Private Color2 As String
+    Private canDecimales As Integer
+    Private condicion As String = ""
+    Private condicionSucursal As String = ""
+    Private orden As String = ""
+
+    Private Sub cargarcombobox()
+        FlatComboBox3.Items.Clear()
+        FlatComboBox3.Items.Add("CODIGO")
+        FlatComboBox3.Items.Add("DESCRIPCION")
+    End Sub
+
+    ''' <summary>F9 opens the product search.</summary>
+    Private Sub Opciones(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.F9 Then
+            Buscar_TablaF9("PRODUCTOS", "DESPRODUCTO", "CODPRODUCTO", "CODIGOBARRA", "Buscar Productos", "", "", "", "ISNULL(CODIGOORIGINAL,'')", "Código Original", "ISNULL(CONVERT(VARCHAR, FECHAINGRESO, 103),'')", "Ingreso", "", "", "", "", "", 1)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Stops at the first reversed range (both ends filled) and at a report with no currency or
+    ''' rate, with its message.
+    ''' </summary>
+    Private Function Validaciones() As Boolean
+        For Each par As TextBox() In {New TextBox() {TextBox9, TextBox10}, New TextBox() {TextBox1, TextBox2}, New TextBox() {TextBox3, TextBox4},
+                                      New TextBox() {TextBox5, TextBox6}, New TextBox() {TextBox7, TextBox8}, New TextBox() {TextBox11, TextBox12},
+                                      New TextBox() {TextBox13, TextBox14}, New TextBox() {TextBox15, TextBox16}, New TextBox() {TextBox17, TextBox18}}
+            Dim mensaje As String = funcion.validacion_rango_informe(par(0), par(1))
+            If mensaje <> "0" Then
+                Principal.Mensaje(mensaje)
+                par(1).Focus()
+                Return False
+            End If
+        Next
+        If Val(TxtConta1.Cuenta) <> 0 And Val(TxtConta2.Cuenta) <> 0 And Val(TxtConta2.Cuenta) < Val(TxtConta1.Cuenta) Then
+            Principal.Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
+            TxtConta2.Focus()
+            Return False
+        End If
+        If TextBox19.Text.Trim = "" Or TxtMoneda1.Text.Trim = "" Then
+            Principal.Mensaje("Debe ingresar una moneda y su cotizacion para el informe")
+            TextBox19.Focus()
+            Return False
+        End If
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' The product ranges (P, F, L, R, UM, CP, SC, MC and the account PL) in condicion, the branch
+    ''' range (S) in condicionSucursal, and the order of FlatComboBox3.
+    ''' </summary>
+    Private Sub ArmarCondicion()
+        condicion = funcion.armar_condiciones_informe("", "P.CODIGOBARRA", TextBox1, TextBox2, 20, 0)
+        condicion = funcion.armar_condiciones_informe(condicion, "F.NUMFAMILIA", TextBox3, TextBox4, 10, 0)
+        condicion = funcion.armar_condiciones_informe(condicion, "L.NUMLINEA", TextBox5, TextBox6, 10, 0)
+        condicion = funcion.armar_condiciones_informe(condicion, "R.NUMRUBRO", TextBox7, TextBox8, 10, 0)
+        condicion = funcion.armar_condiciones_informe(condicion, "UM.NUMMEDIDA", TextBox11, TextBox12, 10, 0)
+        condicion = funcion.armar_condiciones_informe(condicion, "CP.NUMCATEGORIA", TextBox13, TextBox14, 10, 0)
+        condicion = funcion.armar_condiciones_informe(condicion, "SC.NUMSUBCATEGORIA", TextBox15, TextBox16, 10, 0)
+        condicion = funcion.armar_condiciones_informe(condicion, "MC.NUMMARCA", TextBox17, TextBox18, 10, 0)
+        If Val(TxtConta1.Cuenta) <> 0 Then condicion &= " AND PL.NUMPLANCUENTA >= " & TxtConta1.Cuenta & " "
+        If Val(TxtConta2.Cuenta) <> 0 Then condicion &= " AND PL.NUMPLANCUENTA <= " & TxtConta2.Cuenta & " "
+        condicionSucursal = funcion.armar_condiciones_informe("", "S.NUMSUCURSAL", TextBox9, TextBox10, 10, 0)
+        If FlatComboBox3.SelectedItem = "DESCRIPCION" Then
+            orden = ", DESPRODUCTO"
+        ElseIf RadioButton2.Checked Then
+            orden = ", CODIGOBARRAORDEN"
+        Else
+            orden = ", CODIGOBARRA"
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Shows the stock of the ranges valued at the last cost (Ultimo Costo) or the average cost,
+    ''' in the report currency; Mostrar Stock Cero keeps the products with no stock, Mostrar
+    ''' Resumen gives one row a branch.
+    ''' </summary>
+    Private Sub infStockValorizado()
+        Dim titulo As Byte
+        If FlatCheckBox1.Checked = True Then titulo = 1 Else titulo = 0
+
+        Ver = New VerInformes
+        reporte = New Reportes.infStockValorizado
+        reporte.SetDataSource(informe.InfStockValorizado(TextBox19.Tag, Label21.Text, TxtMoneda1.Text, canDecimales, Fecha1.FechaCadena, Label18.Text, Label20.Text,
+                                                         condicion, condicionSucursal, orden, RadioButton4.Checked, FlatCheckBox2.Checked, FlatCheckBox3.Checked, titulo))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
+
+#End Region
+
 End Class
 End Namespace
