@@ -372,25 +372,25 @@ Partial Class ControlCargaCompras2
         '
         'GroupBox1
         '
-        Me.GroupBox1.Location = New System.Drawing.Point(560, 188)
+        Me.GroupBox1.Location = New System.Drawing.Point(500, 188)
         Me.GroupBox1.Name = "GroupBox1"
-        Me.GroupBox1.Size = New System.Drawing.Size(200, 48)
+        Me.GroupBox1.Size = New System.Drawing.Size(250, 48)
         Me.GroupBox1.TabIndex = 34
         '
         'RadioButton3
         '
         Me.RadioButton3.Location = New System.Drawing.Point(8, 14)
         Me.RadioButton3.Name = "RadioButton3"
-        Me.RadioButton3.Size = New System.Drawing.Size(90, 20)
+        Me.RadioButton3.Size = New System.Drawing.Size(115, 20)
         Me.RadioButton3.TabIndex = 35
         Me.RadioButton3.Text = "Fecha Compra"
         Me.GroupBox1.Controls.Add(Me.RadioButton3)
         '
         'RadioButton4
         '
-        Me.RadioButton4.Location = New System.Drawing.Point(100, 14)
+        Me.RadioButton4.Location = New System.Drawing.Point(125, 14)
         Me.RadioButton4.Name = "RadioButton4"
-        Me.RadioButton4.Size = New System.Drawing.Size(96, 20)
+        Me.RadioButton4.Size = New System.Drawing.Size(120, 20)
         Me.RadioButton4.TabIndex = 36
         Me.RadioButton4.Text = "Fecha Grabación"
         Me.GroupBox1.Controls.Add(Me.RadioButton4)
