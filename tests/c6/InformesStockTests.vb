@@ -64,6 +64,19 @@ Public Class InformesStockTests
             Select(Function(f) String.Join("|", f.ItemArray.Select(Function(v) Convert.ToString(v).Trim))).ToList
     End Function
 
+    ''' <summary>Runs accion while a timer closes each message box it shows.</summary>
+    Private Shared Sub Cerrando(ByVal accion As Action)
+        Using reloj As New Timer With {.Interval = 200}
+            AddHandler reloj.Tick, Sub()
+                                       For Each abierto In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToArray()
+                                           abierto.Close()
+                                       Next
+                                   End Sub
+            reloj.Start()
+            accion()
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Opens the screen of the menu item, lets preparar fill it, clicks its Mostrar while a timer
     ''' closes each message box, and returns the rows that the report viewer shows, Nothing if it
@@ -75,15 +88,7 @@ Public Class InformesStockTests
         Assert.NotNull(pantalla)
         preparar?.Invoke(pantalla)
         Principal.Ver = Nothing
-        Using reloj As New Timer With {.Interval = 200}
-            AddHandler reloj.Tick, Sub()
-                                       For Each abierto In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToArray()
-                                           abierto.Close()
-                                       Next
-                                   End Sub
-            reloj.Start()
-            pantalla.Controls.Find("cmdMostrar", True).OfType(Of Button).Single.PerformClick()
-        End Using
+        Cerrando(Sub() pantalla.Controls.Find("cmdMostrar", True).OfType(Of Button).Single.PerformClick())
         pantalla.Close()
         If Principal.Ver Is Nothing Then Return Nothing
         Dim informe = Filas(Principal.Ver)
@@ -152,6 +157,28 @@ Public Class InformesStockTests
                                                                   Invoke(pantalla, {pantalla, EventArgs.Empty})
                                                           End Sub)
             Assert.True(dolares.Any(Function(f) f.Contains("A96") AndAlso f.Contains("|25|125|")), String.Join(" / ", dolares))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Stock Valorizado: a branch code typed into its range shows the branch's name when the box is
+    ''' left, and an account that does not exist is cleared with its message.
+    ''' </summary>
+    <Fact>
+    Public Sub StockValorizado_UnCodigoEscrito_MuestraSuNombre_YUnaCuentaQueNoExisteSeBorra()
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim pantalla As Form = Sesion.Pulsar("StockValorizadoToolStripMenuItem")
+            Dim dejar = Sub(caja As String, texto As String)
+                            pantalla.Controls.Find(caja, True).Single.Text = texto
+                            Cerrando(Sub() pantalla.GetType.GetMethod(caja & "_Validated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                                         Invoke(pantalla, {pantalla, EventArgs.Empty}))
+                        End Sub
+            dejar("TextBox9", "96")
+            dejar("TxtConta1", "9999")
+            Assert.Equal("DEPOSITO C6", pantalla.Controls.Find("Label18", True).Single.Text.Trim)
+            Assert.Equal("", pantalla.Controls.Find("TxtConta1", True).Single.Text)
+            pantalla.Close()
         End Using
     End Sub
 

@@ -814,6 +814,186 @@ Partial Public Class StockValorizado
     End Sub
 #End Region
 
+#Region "Desde y Hasta Producto, Unidad y Cuenta"
+    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress, TextBox2.KeyPress
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        Dim caja As TextBox = sender
+
+        If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
+            KeyAscii = 0
+        Else
+            If KeyAscii = 13 Then
+                If caja Is TextBox1 Then TextBox2.Focus() Else Fecha1.Focus()
+            End If
+        End If
+
+        If KeyAscii = 42 Then
+            MdBuscador.Buscar_Tabla("PRODUCTOS", "DESPRODUCTO", "CODPRODUCTO", "CODIGOBARRA", "Buscar Productos", "", "", "", "", "", "", "", "", "", "", "", "")
+            If MdBuscador.Campo_clave_tablas <> "0" Then
+                caja.Tag = MdBuscador.Campo_clave_tablas
+                caja.Text = MdBuscador.Campo_numero_tablas
+                If caja Is TextBox1 Then Label2.Text = MdBuscador.Campo_descripcion_tablas Else Label4.Text = MdBuscador.Campo_descripcion_tablas
+            End If
+            KeyAscii = 0
+        End If
+
+        If (KeyAscii = 0) Then e.Handled = True
+    End Sub
+
+    Private Sub TextBox11_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox11.KeyPress, TextBox12.KeyPress
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        Dim caja As TextBox = sender
+
+        If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
+            KeyAscii = 0
+        Else
+            If KeyAscii = 13 Then
+                If caja Is TextBox11 Then TextBox12.Focus() Else TxtConta1.Focus()
+            End If
+        End If
+
+        If KeyAscii = 42 Then
+            MdBuscador.Buscar_Tabla("UNIDADMEDIDA", "DESMEDIDA", "CODMEDIDA", "NUMMEDIDA", "Buscar Unidad de Medida", "", "", "", "", "", "", "", "", "", "", "", "")
+            If MdBuscador.Campo_clave_tablas <> "0" Then
+                caja.Tag = MdBuscador.Campo_clave_tablas
+                caja.Text = MdBuscador.Campo_numero_tablas
+                If caja Is TextBox11 Then Label22.Text = MdBuscador.Campo_descripcion_tablas Else Label24.Text = MdBuscador.Campo_descripcion_tablas
+            End If
+            KeyAscii = 0
+        End If
+
+        If (KeyAscii = 0) Then e.Handled = True
+    End Sub
+
+    Private Sub TxtConta1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtConta1.KeyPress
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+
+        If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
+            KeyAscii = 0
+        Else
+            If KeyAscii = 13 Then
+                TxtConta2.Focus()
+            End If
+            If KeyAscii = 42 Then
+                MdBuscador.Buscar_Tabla("PLANCUENTAS", "DESPLANCUENTA", "CODPLANCUENTA", "NUMPLANCUENTA", "Buscar Cuenta", "ASENTABLE = 1 AND CODEMPRESA =", "", "", "", "", "", "", "", "", "", "", "")
+                If MdBuscador.Campo_clave_tablas <> "0" Then
+                    TxtConta1.Tag = MdBuscador.Campo_clave_tablas
+                    TxtConta1.SetText(MdBuscador.Campo_numero_tablas)
+                    Label26.Text = MdBuscador.Campo_descripcion_tablas
+                End If
+                KeyAscii = 0
+            End If
+        End If
+
+        If (KeyAscii = 0) Then e.Handled = True
+    End Sub
+
+    Private Sub Fecha1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Fecha1.KeyPress
+        If Asc(e.KeyChar) = 13 Then
+            TextBox19.Focus()
+        End If
+    End Sub
+#End Region
+
+#Region "Flechas"
+    ''' <summary>
+    ''' Up and Down move along the order of Enter: TextBox9, TextBox10, TextBox3 to TextBox8, then
+    ''' TextBox11, TextBox12, TxtConta1, TextBox1, TextBox2 and Fecha1.
+    ''' </summary>
+    Private Sub Flechas_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox9.KeyDown, TextBox10.KeyDown, TextBox3.KeyDown, TextBox4.KeyDown,
+            TextBox5.KeyDown, TextBox6.KeyDown, TextBox7.KeyDown, TextBox8.KeyDown, TextBox11.KeyDown, TextBox12.KeyDown, TxtConta1.KeyDown, TextBox1.KeyDown, TextBox2.KeyDown, Fecha1.KeyDown
+        Dim orden As Control() = {TextBox9, TextBox10, TextBox3, TextBox4, TextBox5, TextBox6, TextBox7, TextBox8, TextBox13,
+                                  TextBox18, TextBox11, TextBox12, TxtConta1, TxtConta2, TextBox1, TextBox2, Fecha1, TextBox19}
+        Dim i As Integer = Array.IndexOf(orden, sender)
+        Select Case e.KeyCode
+            Case System.Windows.Forms.Keys.Up
+                If i > 0 Then orden(i - 1).Focus()
+                e.Handled = True
+            Case System.Windows.Forms.Keys.Down
+                orden(i + 1).Focus()
+                e.Handled = True
+        End Select
+    End Sub
+#End Region
+
+#Region "Validated"
+    ''' <summary>A code typed into a range shows its description, or the message of one that does not exist.</summary>
+    Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
+        Mensaje(funcion.descripcion_rango(TextBox1, Label2, "CODIGOBARRA", "PRODUCTOS", "DESPRODUCTO", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox2_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.Validated
+        Mensaje(funcion.descripcion_rango(TextBox2, Label4, "CODIGOBARRA", "PRODUCTOS", "DESPRODUCTO", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox3_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox3.Validated
+        Mensaje(funcion.descripcion_rango(TextBox3, Label6, "NUMFAMILIA", "FAMILIA", "DESFAMILIA", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox4_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox4.Validated
+        Mensaje(funcion.descripcion_rango(TextBox4, Label8, "NUMFAMILIA", "FAMILIA", "DESFAMILIA", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox5_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox5.Validated
+        Mensaje(funcion.descripcion_rango(TextBox5, Label10, "NUMLINEA", "LINEA", "DESLINEA", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox6_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox6.Validated
+        Mensaje(funcion.descripcion_rango(TextBox6, Label12, "NUMLINEA", "LINEA", "DESLINEA", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox7_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox7.Validated
+        Mensaje(funcion.descripcion_rango(TextBox7, Label14, "NUMRUBRO", "RUBRO", "DESRUBRO", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox8_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox8.Validated
+        Mensaje(funcion.descripcion_rango(TextBox8, Label16, "NUMRUBRO", "RUBRO", "DESRUBRO", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox9_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox9.Validated
+        Mensaje(funcion.descripcion_rango(TextBox9, Label18, "NUMSUCURSAL", "SUCURSAL", "DESSUCURSAL", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox10_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox10.Validated
+        Mensaje(funcion.descripcion_rango(TextBox10, Label20, "NUMSUCURSAL", "SUCURSAL", "DESSUCURSAL", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox11_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox11.Validated
+        Mensaje(funcion.descripcion_rango(TextBox11, Label22, "NUMMEDIDA", "UNIDADMEDIDA", "DESMEDIDA", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox12_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox12.Validated
+        Mensaje(funcion.descripcion_rango(TextBox12, Label24, "NUMMEDIDA", "UNIDADMEDIDA", "DESMEDIDA", EmpCodigo), Nothing)
+    End Sub
+
+    ''' <summary>An account that does not exist or takes no entries is cleared, and the focus stays on it.</summary>
+    Private Sub TxtConta1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtConta1.Validated
+        If Val(TxtConta1.Cuenta) <> 0 Then
+            Dim cod As Long = funcion.Validar_Tabla("CODPLANCUENTA", "PLANCUENTAS", "NUMPLANCUENTA", TxtConta1.Cuenta, EmpCodigo & "  and asentable = 1")
+            If cod <> 0 Then
+                TxtConta1.Tag = cod
+                Label26.Text = funcion.Descripcion_Tabla("DESPLANCUENTA", "PLANCUENTAS", "CODPLANCUENTA", CStr(cod), EmpCodigo)
+            Else
+                Mensaje("La cuenta contable no existe, ingrese otra")
+                TxtConta1.Cuenta = "0"
+                TxtConta1.Text = ""
+                TxtConta1.Mask = TxtConta1.Mask
+                TxtConta1.Focus()
+                Label26.Text = ""
+            End If
+        Else
+            TxtConta1.Tag = 0
+            Label26.Text = ""
+        End If
+    End Sub
+
+    ''' <summary>A new date brings the report currency's rate of that day.</summary>
+    Private Sub Fecha1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Fecha1.Validated
+        Mensaje(Fecha1.Mensaje, Nothing)
+        MonedaCotizacion()
+    End Sub
+#End Region
+
 #Region "Informe"
 
     Private Color1 As String
