@@ -533,5 +533,19 @@ Partial Public Class InfVentasAnuladasAuditoria
 
     Dim mostrar As Boolean = True
 
+
+    ''' <summary>
+    ''' The sales cancelled between the dates (SentInformes.Informes.InfVentasAnuladasAuditoria) in
+    ''' the cancelled sales report.
+    ''' </summary>
+    Private Sub InformeVentasAnuladas()
+        Ver = New VerInformes
+        reporte = New Reportes.InfRemisionesAnuladasVertical
+        reporte.SetDataSource(informe.InfVentasAnuladasAuditoria(TextBox1.Text, TextBox2.Text, condiciones))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
 End Class
 End Namespace

@@ -703,5 +703,19 @@ Partial Public Class RangoComisionVendedor
         Limpiar()
     End Sub
 
+
+    ''' <summary>
+    ''' The commission of each seller of the ranges (SentInformes.Informes.infComisionVendedor) in
+    ''' the sellers' commission summary.
+    ''' </summary>
+    Private Sub infComisionVendedor1()
+        Ver = New VerInformes
+        reporte = New Reportes.infComisionVendedorResumen
+        reporte.SetDataSource(informe.infComisionVendedor(TextBox1.Text, TextBox2.Text, TextBox5.Text, TextBox6.Text, Fecha1.FechaCadena, Fecha2.FechaCadena, Condiciones))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
 End Class
 End Namespace

@@ -1130,5 +1130,19 @@ Partial Public Class RangoMovimientoProductosPresupuestos
     Private Sub TextBox13_TextChanged(sender As Object, e As EventArgs) Handles TextBox13.TextChanged
 
     End Sub
+
+    ''' <summary>
+    ''' The products of the quotes of the ranges (SentInformes.Informes.InfMovimientoPresupuesto) in
+    ''' the quote report.
+    ''' </summary>
+    Private Sub Informe()
+        Ver = New VerInformes
+        reporte = New Reportes.infPresupuestonuevo
+        reporte.SetDataSource(Principal.informe.InfMovimientoPresupuesto(TextBox2.Text, TextBox13.Text, condiciones))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
 End Class
 End Namespace

@@ -1033,5 +1033,18 @@ Partial Public Class RangoResumenIVA
             lblDescripSucursalHasta.Text = ""
         End If
     End Sub
+
+    ''' <summary>
+    ''' The VAT of the sales of the ranges (SentInformes.Informes.infResumenIVA) in the VAT report.
+    ''' </summary>
+    Private Sub infResumenIVA()
+        Ver = New VerInformes
+        reporte = New Reportes.infVentasIVA
+        reporte.SetDataSource(informe.infResumenIVA(lblDescripSucursalDesde.Text, lblDescripSucursalHasta.Text, Label7.Text, Label17.Text, Fecha1.FechaCadena, Fecha2.FechaCadena, Label15.Text, condiciones))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
 End Class
 End Namespace
