@@ -224,4 +224,26 @@ Public Class ArchivosTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Producto_AltaYModificacion()
+        Valor("INSERT INTO FAMILIA (CODFAMILIA, CODEMPRESA, NUMFAMILIA, DESFAMILIA) VALUES (60, 1, '60', 'ALMACEN')")
+        Using producto As New Producto
+            producto.Show()
+            Pulsar(producto.cmdNuevo)
+            producto.TextBox2.Text = "7790001"
+            producto.TextBox3.Text = "ARROZ"
+            ' The family as its box's lookup leaves it.
+            producto.TextBox5.Tag = 60
+            Pulsar(producto.cmdGrabar)
+            Assert.Equal(60D, CDec(Valor("SELECT CODFAMILIA FROM PRODUCTOS WHERE CODIGOBARRA = '7790001'")))
+            Assert.Equal("ARROZ", producto.TextBox3.Text)
+            Assert.Equal("ALMACEN", producto.Label22.Text)
+            Pulsar(producto.cmdModificar)
+            producto.TextBox3.Text = "ARROZ 1KG"
+            Pulsar(producto.cmdGrabar)
+            Assert.Equal("ARROZ 1KG", Valor("SELECT DESPRODUCTO FROM PRODUCTOS WHERE CODIGOBARRA = '7790001'"))
+            Assert.Equal(60D, CDec(Valor("SELECT CODFAMILIA FROM PRODUCTOS WHERE CODIGOBARRA = '7790001'")))
+        End Using
+    End Sub
+
 End Class
