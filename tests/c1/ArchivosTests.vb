@@ -246,4 +246,32 @@ Public Class ArchivosTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Sucursal_DesdeElMenu_GrabaLaSucursalEnSuZona()
+        Valor("INSERT INTO ZONA (CODZONA, CODEMPRESA, NUMZONA, DESZONA) VALUES (80, 1, 'Z80', 'ZONA NORTE')")
+        Sesion.Abrir()
+        Dim sucursal = CType(Sesion.Pulsar("SucursalToolStripMenuItem"), Sucursal)
+        Pulsar(sucursal.cmdNuevo)
+        sucursal.TextBox2.Text = "5"
+        sucursal.TextBox3.Text = "SUCURSAL NORTE"
+        ' The zone as its box's lookup leaves it.
+        sucursal.TextBox5.Tag = 80
+        Pulsar(sucursal.cmdGrabar)
+        Assert.Equal(80D, CDec(Valor("SELECT CODZONA FROM SUCURSAL WHERE NUMSUCURSAL = 5 AND CODEMPRESA = 1")))
+        Assert.Equal("SUCURSAL NORTE", sucursal.TextBox3.Text)
+        sucursal.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DescuentoProducto_DesdeElMenu_GrabaElPorcentaje()
+        Sesion.Abrir()
+        Dim descuento = CType(Sesion.Pulsar("DescuentoToolStripMenuItem"), DescuentoProducto)
+        Pulsar(descuento.cmdNuevo)
+        descuento.TextBox2.Text = "D1"
+        descuento.TxtMoneda1.TextoSQL("15")
+        Pulsar(descuento.cmdGrabar)
+        Assert.Equal(15D, CDec(Valor("SELECT PORCENTAJEDESCUENTO FROM DESCUENTOPRODUCTO WHERE NUMDESCUENTO = 'D1' AND CODEMPRESA = 1")))
+        descuento.Close()
+    End Sub
+
 End Class
