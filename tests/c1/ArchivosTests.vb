@@ -224,4 +224,54 @@ Public Class ArchivosTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Producto_AltaYModificacion()
+        Valor("INSERT INTO FAMILIA (CODFAMILIA, CODEMPRESA, NUMFAMILIA, DESFAMILIA) VALUES (60, 1, '60', 'ALMACEN')")
+        Using producto As New Producto
+            producto.Show()
+            Pulsar(producto.cmdNuevo)
+            producto.TextBox2.Text = "7790001"
+            producto.TextBox3.Text = "ARROZ"
+            ' The family as its box's lookup leaves it.
+            producto.TextBox5.Tag = 60
+            Pulsar(producto.cmdGrabar)
+            Assert.Equal(60D, CDec(Valor("SELECT CODFAMILIA FROM PRODUCTOS WHERE CODIGOBARRA = '7790001'")))
+            Assert.Equal("ARROZ", producto.TextBox3.Text)
+            Assert.Equal("ALMACEN", producto.Label22.Text)
+            Pulsar(producto.cmdModificar)
+            producto.TextBox3.Text = "ARROZ 1KG"
+            Pulsar(producto.cmdGrabar)
+            Assert.Equal("ARROZ 1KG", Valor("SELECT DESPRODUCTO FROM PRODUCTOS WHERE CODIGOBARRA = '7790001'"))
+            Assert.Equal(60D, CDec(Valor("SELECT CODFAMILIA FROM PRODUCTOS WHERE CODIGOBARRA = '7790001'")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Sucursal_DesdeElMenu_GrabaLaSucursalEnSuZona()
+        Valor("INSERT INTO ZONA (CODZONA, CODEMPRESA, NUMZONA, DESZONA) VALUES (80, 1, 'Z80', 'ZONA NORTE')")
+        Sesion.Abrir()
+        Dim sucursal = CType(Sesion.Pulsar("SucursalToolStripMenuItem"), Sucursal)
+        Pulsar(sucursal.cmdNuevo)
+        sucursal.TextBox2.Text = "5"
+        sucursal.TextBox3.Text = "SUCURSAL NORTE"
+        ' The zone as its box's lookup leaves it.
+        sucursal.TextBox5.Tag = 80
+        Pulsar(sucursal.cmdGrabar)
+        Assert.Equal(80D, CDec(Valor("SELECT CODZONA FROM SUCURSAL WHERE NUMSUCURSAL = 5 AND CODEMPRESA = 1")))
+        Assert.Equal("SUCURSAL NORTE", sucursal.TextBox3.Text)
+        sucursal.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DescuentoProducto_DesdeElMenu_GrabaElPorcentaje()
+        Sesion.Abrir()
+        Dim descuento = CType(Sesion.Pulsar("DescuentoToolStripMenuItem"), DescuentoProducto)
+        Pulsar(descuento.cmdNuevo)
+        descuento.TextBox2.Text = "D1"
+        descuento.TxtMoneda1.TextoSQL("15")
+        Pulsar(descuento.cmdGrabar)
+        Assert.Equal(15D, CDec(Valor("SELECT PORCENTAJEDESCUENTO FROM DESCUENTOPRODUCTO WHERE NUMDESCUENTO = 'D1' AND CODEMPRESA = 1")))
+        descuento.Close()
+    End Sub
+
 End Class
