@@ -33,6 +33,8 @@ Public Class TablasTests
     <InlineData("PRODUCTO3ToolStripMenuItem", "TextBox1", "TextBox2", "RUBRO", "NUMRUBRO", "DESRUBRO")>
     <InlineData("CategoríaToolStripMenuItem", "TextBox1", "TextBox2", "CATEGORIAPRODUCTO", "NUMCATEGORIA", "DESCATEGORIA")>
     <InlineData("SubCategoríaToolStripMenuItem", "TextBox1", "TextBox2", "SUBCATEGORIAPRODUCTO", "NUMSUBCATEGORIA", "DESSUBCATEGORIA")>
+    <InlineData("PRODUCTO4ToolStripMenuItem", "TextBox1", "TextBox2", "COLOR", "NUMCOLOR", "DESCOLOR")>
+    <InlineData("PRODUCTO5ToolStripMenuItem", "TextBox1", "TextBox2", "TALLE", "NUMTALLE", "DESTALLE")>
     <InlineData("MarcaToolStripMenuItem", "TextBox1", "TextBox2", "MARCAS", "NUMMARCAS", "DESMARCAS")>
     <InlineData("TipoDeClienteToolStripMenuItem", "TextBox2", "TextBox3", "TIPOCLIENTE", "NUMTIPOCLIENTE", "DESTIPOCLIENTE")>
     <InlineData("GastoDeCompraToolStripMenuItem", "TextBox2", "TextBox3", "GASTOCOMPRA", "NUMGASTO", "DESGASTO")>
