@@ -142,8 +142,10 @@ Partial Public Class Inventario
         TextBox9.Focus()
     End Sub
 
+    ''' <summary>The caption stays empty: the getter gives an empty text, which Mono's windows need in place of Nothing.</summary>
     Public Overrides Property Text() As String
         Get
+            Return ""
         End Get
         Set(ByVal Value As String)
 

@@ -10,16 +10,15 @@ Partial Public Class Transferencia
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Class-level Dim fields are Private and start at their defaults. Objects are Nothing, numbers
-    ''' are zero and Booleans are False, so each helper must be created before its first use.
+    ''' The data helpers are created with the form, as Load and Nuevo use them at once.
     ''' </summary>
-    Dim sentFuncion As Funcion.Funcion
-    Dim sentfuncion2 As Funcion.Cadenas
-    Dim senttransferencia As SentTransferencia.transferencia
-    Dim sentNotaCredito As SentNotaCredito.NotaCredito
-    Dim sentventas As SentVentas.Ventas
-    Dim sentIva As SentIva.Iva
-    Dim sentdetpc As SentDetallePc.DetPc
+    Dim sentFuncion As New Funcion.Funcion
+    Dim sentfuncion2 As New Funcion.Cadenas
+    Dim senttransferencia As New SentTransferencia.transferencia
+    Dim sentNotaCredito As New SentNotaCredito.NotaCredito
+    Dim sentventas As New SentVentas.Ventas
+    Dim sentIva As New SentIva.Iva
+    Dim sentdetpc As New SentDetallePc.DetPc
     Dim numero As String
     ''' <summary>
     ''' Both fields are typed Object, so the compiler checks nothing about what they hold. Any

@@ -1,0 +1,213 @@
+Imports System.Data.SqlClient
+Imports Stock
+Imports Xunit
+
+''' <summary>
+''' The stock movements of the Movimientos menu on the SQL Server stand-in: each screen as its menu
+''' handler creates it, driven through its own buttons and fields, and what it stored read back.
+''' </summary>
+<CollectionDefinition("Movimientos")>
+Public Class MovimientosCollection
+    Implements ICollectionFixture(Of SqlServerFixture)
+End Class
+
+<Collection("Movimientos")>
+Public Class MovimientosTests
+
+    Private ReadOnly db As SqlServerFixture
+
+    Public Sub New(ByVal db As SqlServerFixture)
+        Me.db = db
+        Principal.EmpCodigo = 1 : Principal.EmpDescripcion = "EMPRESA"
+        Principal.SucCodigo = 1 : Principal.SucDescripcion = "CASA CENTRAL"
+        Principal.UsuCodigo = 1 : Principal.UsuNivel = 1 : Principal.NumSistemas = "2"
+        Principal.funcion = New Funcion.Funcion
+        Principal.informe = New SentInformes.Informes With {.empCodigo = 1, .empDescripcion = "EMPRESA"}
+        Principal.ConfiguracionFactura()
+        Principal.CargarConfiguraciones()
+        Datos()
+    End Sub
+
+    Private Function Ejecutar(ByVal sql As String) As Object
+        Using cnn As New SqlConnection(db.ConnectionString)
+            cnn.Open()
+            Return New SqlCommand(sql, cnn).ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>A product, the vouchers of the movements with this machine's point of issue, the currency and its rate of today, a concept, a supplier and a carrier.</summary>
+    Private Sub Datos()
+        If CLng(Ejecutar("SELECT COUNT(*) FROM PRODUCTOS WHERE CODPRODUCTO = 31")) > 0 Then Exit Sub
+        Dim hoy As String = Date.Today.ToString("yyyyMMdd")
+        Ejecutar("INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO, CODMONEDA, CODIVA, ULTIMOCOSTO, COSTOPP, PRODUCTOACTIVO) VALUES (31, 1, '3100', 'YERBA', 1, 1, 1000, 900, 1)")
+        Ejecutar("INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, CANTIDAD) VALUES (31, 1, 10)")
+        Ejecutar("INSERT INTO IVA (CODIVA, CODEMPRESA, NUMIVA, DESIVA, PORCENTAJEIVA, COHEFICIENTE) VALUES (1, 1, '10', 'IVA 10', 10, 1.1)")
+        Ejecutar("INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, DECIMALES, PRIORIDAD) VALUES (1, 1, 'GS', 'GUARANIES', 0, 1)")
+        Ejecutar("INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, DECIMALES, PRIORIDAD) VALUES (2, 1, 'US', 'DOLARES', 2, 2)")
+        Ejecutar("INSERT INTO COTIZACION (CODMONEDA, CODEMPRESA, FECHAMOVIMIENTO, FACTORCOBRO, FACTORVENTA) VALUES (1, 1, '" & hoy & "', 1, 1)")
+        Ejecutar("INSERT INTO COTIZACION (CODMONEDA, CODEMPRESA, FECHAMOVIMIENTO, FACTORCOBRO, FACTORVENTA) VALUES (2, 1, '" & hoy & "', 1, 1)")
+        Ejecutar("INSERT INTO TIPOCLIENTE (CODTIPOCLIENTE, CODEMPRESA, NUMTIPOCLIENTE, DESTIPOCLIENTE) VALUES (1, 1, 'CONS', 'CONSUMIDOR')")
+        Ejecutar("INSERT INTO CONCEPTO (CODCONCEPTO, CODEMPRESA, NUMCONCEPTO, DESCONCEPTO) VALUES (1, 1, '1', 'AJUSTE DE STOCK')")
+        For Each c As String() In {New String() {"41", "AJU", "AJUSTE"}, New String() {"42", "OC", "ORDEN DE COMPRA"}, New String() {"43", "TRA", "TRANSFERENCIA"}, New String() {"44", "INV", "INVENTARIO"}}
+            Ejecutar("INSERT INTO TIPOCOMPROBANTE (CODCOMPROBANTE, CODEMPRESA, NUMTIPOCOMPRO, DESCOMPROBANTE, ELECTRONICO) VALUES (" & c(0) & ", 1, '" & c(1) & "', '" & c(2) & "', 0)")
+            Ejecutar("INSERT INTO DETPC (IP, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, RANGO1, RANGO2, ULTIMO, IMPRESORA) VALUES ('001', 1, 1, " & c(0) & ", 1, 9999999, 0, '')")
+        Next
+        Ejecutar("INSERT INTO PROVEEDOR (CODPROVEEDOR, CODEMPRESA, NUMPROVEEDOR, APELLIDO, NOMBRE) VALUES (1, 1, '1', 'PROVEEDOR', 'UNO')")
+        Ejecutar("INSERT INTO TIPOTRANSPORTE (CODTRANSPORTE, CODEMPRESA, NUMTRANSPORTE, DESTRANSPORTE) VALUES (1, 1, '1', 'PROPIO')")
+        Ejecutar("INSERT INTO SUCURSAL (CODSUCURSAL, CODEMPRESA, NUMSUCURSAL, DESSUCURSAL, CODSUCURSALPERTENECE) VALUES (2, 1, 2, 'DEPOSITO', 2)")
+    End Sub
+
+    ''' <summary>Runs the action with a timer that closes every modal window (message boxes, confirmations) it opens, answering Yes.</summary>
+    Private Shared Sub Cerrando(ByVal accion As Action)
+        Dim reloj As New Timer With {.Interval = 150}
+        AddHandler reloj.Tick, Sub()
+                                   For Each abierto As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                       If abierto.Modal Then
+                                           abierto.DialogResult = DialogResult.Yes
+                                           abierto.Close()
+                                       End If
+                                   Next
+                               End Sub
+        reloj.Start()
+        Try
+            accion()
+        Finally
+            reloj.Stop()
+            reloj.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>Types the text into the box and leaves it, as the user does: its Validated handlers run.</summary>
+    Private Shared Sub Escribir(ByVal caja As Control, ByVal texto As String)
+        caja.Text = texto
+        Evento(caja, "OnValidated")
+    End Sub
+
+    ''' <summary>Raises the control's event through its On... method, as Windows does when the focus moves.</summary>
+    Private Shared Sub Evento(ByVal control As Control, ByVal metodo As String)
+        GetType(Control).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub Ajuste_GrabaElAjusteEnMas_YSumaLaCantidadAlStockDeLaSucursal()
+        Dim antes As Decimal = CDec(Ejecutar("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 31 AND CODSUCURSAL = 1"))
+        Using New Cultura("es-PY")
+            Dim f As New Ajustes
+            Cerrando(Sub()
+                         f.Show()
+                         Application.DoEvents()
+                         f.cmdNuevo.PerformClick()
+                         Escribir(f.TextBox3, "AJU")
+                         Escribir(f.TextBox7, "1")
+                         f.RadioButton1.Checked = True
+                         Escribir(f.TextBox9, "3100")
+                         Escribir(f.TxtMoneda3, "5")
+                         f.txtFocus.Text = "linea"
+                         Evento(f.txtFocus, "OnGotFocus")
+                         f.cmdGrabar.PerformClick()
+                         f.Close()
+                     End Sub)
+        End Using
+        Assert.Equal(1L, CLng(Ejecutar("SELECT COUNT(*) FROM AJUSTE WHERE CODEMPRESA = 1 AND TIPOAJUSTE = 1")))
+        Assert.Equal(antes + 5, CDec(Ejecutar("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 31 AND CODSUCURSAL = 1")))
+    End Sub
+
+    <Fact>
+    Public Sub OrdenCompra_GrabaLaOrdenConSusLineas_YNumeraDesdeElPuntoDeExpedicion()
+        Using New Cultura("es-PY")
+            Dim f As New OrdenCompra
+            Cerrando(Sub()
+                         f.Show()
+                         Application.DoEvents()
+                         f.cmdNuevo.PerformClick()
+                         Escribir(f.TextBox2, "1")
+                         Escribir(f.TextBox3, "OC")
+                         Escribir(f.TextBox7, "1")
+                         Escribir(f.TextBox9, "3100")
+                         Escribir(f.TxtMoneda3, "2")
+                         f.txtFocus.Text = "linea"
+                         Evento(f.txtFocus, "OnGotFocus")
+                         f.cmdGrabar.PerformClick()
+                         f.Close()
+                     End Sub)
+        End Using
+        Assert.Equal("1", CStr(Ejecutar("SELECT RTRIM(NUMORDENCOMPRA) FROM ORDENCOMPRA WHERE CODPROVEEDOR = 1 AND CODCOMPROBANTE = 42")))
+        Assert.Equal(2000D, CDec(Ejecutar("SELECT SUM(CANTIDAD * COSTO) FROM ORDENCOMPRADETALLE WHERE CODPRODUCTO = 31")))
+        Assert.Equal(1L, CLng(Ejecutar("SELECT ULTIMO FROM DETPC WHERE CODCOMPROBANTE = 42")))
+    End Sub
+
+    ''' <summary>Nuevo, the number and the description typed, Grabar: the screen's table gets the row and the screen shows it.</summary>
+    Private Shared Sub Alta(ByVal f As Form, ByVal numero As String, ByVal descripcion As String)
+        Dim caja = Function(nombre As String) f.Controls.Find(nombre, True).Single()
+        Cerrando(Sub()
+                     f.Show()
+                     Application.DoEvents()
+                     CType(caja("cmdNuevo"), Button).PerformClick()
+                     caja("TextBox1").Text = numero
+                     caja("TextBox2").Text = descripcion
+                     CType(caja("cmdGrabar"), Button).PerformClick()
+                     Application.DoEvents()
+                 End Sub)
+        Assert.Equal(descripcion, caja("TextBox2").Text)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub EstadoReparto_GrabaElEstado()
+        Alta(New frmEstadoReparto, "1", "ENTREGADO")
+        Assert.Equal("ENTREGADO", CStr(Ejecutar("SELECT RTRIM(DESESTADOREPARTO) FROM ESTADOREPARTO WHERE NUMESTADOREPARTO = '1' AND CODEMPRESA = 1")))
+    End Sub
+
+    <Fact>
+    Public Sub RubroDeCliente_YTiposDeNotificaciones_GrabanCadaUnoEnSuTabla()
+        Alta(New RubroCliente, "7", "FARMACIA")
+        Alta(New TipoNotificaciones, "7", "AVISO DE PAGO")
+        Assert.Equal("FARMACIA", CStr(Ejecutar("SELECT RTRIM(DESRUBROCLIENTE) FROM RUBROCLIENTE WHERE NUMRUBROCLIENTE = '7'")))
+        Assert.Equal("AVISO DE PAGO", CStr(Ejecutar("SELECT RTRIM(DESTIPONOTIFICACION) FROM TIPONOTIFICACION WHERE NUMTIPONOTIFICACION = '7'")))
+    End Sub
+
+    <Fact>
+    Public Sub Inventario_GrabaElConteoDeLaSucursal()
+        Using New Cultura("es-PY")
+            Dim f As New Inventario
+            Cerrando(Sub()
+                         f.Show()
+                         Application.DoEvents()
+                         f.cmdNuevo.PerformClick()
+                         Escribir(f.TextBox3, "INV")
+                         f.RadioButton1.Checked = True
+                         Escribir(f.TextBox9, "3100")
+                         Escribir(f.TxtMoneda3, "8")
+                         f.txtFocus.Text = "linea"
+                         Evento(f.txtFocus, "OnGotFocus")
+                         f.cmdGrabar.PerformClick()
+                         f.Close()
+                     End Sub)
+        End Using
+        Assert.Equal(1L, CLng(Ejecutar("SELECT COUNT(*) FROM INVENTARIO WHERE CODEMPRESA = 1 AND CODCOMPROBANTE = 44 AND TIPOINVENTARIO = 1")))
+    End Sub
+
+    <Fact>
+    Public Sub Transferencia_GrabaElTrasladoEntreSucursales()
+        Using New Cultura("es-PY")
+            Dim f As New Transferencia
+            Cerrando(Sub()
+                         f.Show()
+                         Application.DoEvents()
+                         f.cmdNuevo.PerformClick()
+                         Escribir(f.TextBox7, "2")
+                         Escribir(f.TextBox3, "TRA")
+                         Escribir(f.TxtMoneda7, "10")
+                         Escribir(f.TextBox9, "3100")
+                         Escribir(f.TxtMoneda3, "3")
+                         f.txtFocus.Text = "linea"
+                         Evento(f.txtFocus, "OnGotFocus")
+                         f.cmdGrabar.PerformClick()
+                         f.Close()
+                     End Sub)
+        End Using
+        Assert.Equal(1L, CLng(Ejecutar("SELECT COUNT(*) FROM TRANFERENCIA WHERE CODEMPRESA = 1 AND CODCOMPROBANTE = 43")))
+    End Sub
+
+End Class
