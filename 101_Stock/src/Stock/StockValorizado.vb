@@ -814,5 +814,281 @@ Partial Public Class StockValorizado
     End Sub
 #End Region
 
+#Region "Desde y Hasta Producto, Unidad y Cuenta"
+    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress, TextBox2.KeyPress
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        Dim caja As TextBox = sender
+
+        If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
+            KeyAscii = 0
+        Else
+            If KeyAscii = 13 Then
+                If caja Is TextBox1 Then TextBox2.Focus() Else Fecha1.Focus()
+            End If
+        End If
+
+        If KeyAscii = 42 Then
+            MdBuscador.Buscar_Tabla("PRODUCTOS", "DESPRODUCTO", "CODPRODUCTO", "CODIGOBARRA", "Buscar Productos", "", "", "", "", "", "", "", "", "", "", "", "")
+            If MdBuscador.Campo_clave_tablas <> "0" Then
+                caja.Tag = MdBuscador.Campo_clave_tablas
+                caja.Text = MdBuscador.Campo_numero_tablas
+                If caja Is TextBox1 Then Label2.Text = MdBuscador.Campo_descripcion_tablas Else Label4.Text = MdBuscador.Campo_descripcion_tablas
+            End If
+            KeyAscii = 0
+        End If
+
+        If (KeyAscii = 0) Then e.Handled = True
+    End Sub
+
+    Private Sub TextBox11_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox11.KeyPress, TextBox12.KeyPress
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        Dim caja As TextBox = sender
+
+        If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
+            KeyAscii = 0
+        Else
+            If KeyAscii = 13 Then
+                If caja Is TextBox11 Then TextBox12.Focus() Else TxtConta1.Focus()
+            End If
+        End If
+
+        If KeyAscii = 42 Then
+            MdBuscador.Buscar_Tabla("UNIDADMEDIDA", "DESMEDIDA", "CODMEDIDA", "NUMMEDIDA", "Buscar Unidad de Medida", "", "", "", "", "", "", "", "", "", "", "", "")
+            If MdBuscador.Campo_clave_tablas <> "0" Then
+                caja.Tag = MdBuscador.Campo_clave_tablas
+                caja.Text = MdBuscador.Campo_numero_tablas
+                If caja Is TextBox11 Then Label22.Text = MdBuscador.Campo_descripcion_tablas Else Label24.Text = MdBuscador.Campo_descripcion_tablas
+            End If
+            KeyAscii = 0
+        End If
+
+        If (KeyAscii = 0) Then e.Handled = True
+    End Sub
+
+    Private Sub TxtConta1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtConta1.KeyPress
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+
+        If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
+            KeyAscii = 0
+        Else
+            If KeyAscii = 13 Then
+                TxtConta2.Focus()
+            End If
+            If KeyAscii = 42 Then
+                MdBuscador.Buscar_Tabla("PLANCUENTAS", "DESPLANCUENTA", "CODPLANCUENTA", "NUMPLANCUENTA", "Buscar Cuenta", "ASENTABLE = 1 AND CODEMPRESA =", "", "", "", "", "", "", "", "", "", "", "")
+                If MdBuscador.Campo_clave_tablas <> "0" Then
+                    TxtConta1.Tag = MdBuscador.Campo_clave_tablas
+                    TxtConta1.SetText(MdBuscador.Campo_numero_tablas)
+                    Label26.Text = MdBuscador.Campo_descripcion_tablas
+                End If
+                KeyAscii = 0
+            End If
+        End If
+
+        If (KeyAscii = 0) Then e.Handled = True
+    End Sub
+
+    Private Sub Fecha1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Fecha1.KeyPress
+        If Asc(e.KeyChar) = 13 Then
+            TextBox19.Focus()
+        End If
+    End Sub
+#End Region
+
+#Region "Flechas"
+    ''' <summary>
+    ''' Up and Down move along the order of Enter: TextBox9, TextBox10, TextBox3 to TextBox8, then
+    ''' TextBox11, TextBox12, TxtConta1, TextBox1, TextBox2 and Fecha1.
+    ''' </summary>
+    Private Sub Flechas_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox9.KeyDown, TextBox10.KeyDown, TextBox3.KeyDown, TextBox4.KeyDown,
+            TextBox5.KeyDown, TextBox6.KeyDown, TextBox7.KeyDown, TextBox8.KeyDown, TextBox11.KeyDown, TextBox12.KeyDown, TxtConta1.KeyDown, TextBox1.KeyDown, TextBox2.KeyDown, Fecha1.KeyDown
+        Dim orden As Control() = {TextBox9, TextBox10, TextBox3, TextBox4, TextBox5, TextBox6, TextBox7, TextBox8, TextBox13,
+                                  TextBox18, TextBox11, TextBox12, TxtConta1, TxtConta2, TextBox1, TextBox2, Fecha1, TextBox19}
+        Dim i As Integer = Array.IndexOf(orden, sender)
+        Select Case e.KeyCode
+            Case System.Windows.Forms.Keys.Up
+                If i > 0 Then orden(i - 1).Focus()
+                e.Handled = True
+            Case System.Windows.Forms.Keys.Down
+                orden(i + 1).Focus()
+                e.Handled = True
+        End Select
+    End Sub
+#End Region
+
+#Region "Validated"
+    ''' <summary>A code typed into a range shows its description, or the message of one that does not exist.</summary>
+    Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
+        Mensaje(funcion.descripcion_rango(TextBox1, Label2, "CODIGOBARRA", "PRODUCTOS", "DESPRODUCTO", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox2_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.Validated
+        Mensaje(funcion.descripcion_rango(TextBox2, Label4, "CODIGOBARRA", "PRODUCTOS", "DESPRODUCTO", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox3_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox3.Validated
+        Mensaje(funcion.descripcion_rango(TextBox3, Label6, "NUMFAMILIA", "FAMILIA", "DESFAMILIA", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox4_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox4.Validated
+        Mensaje(funcion.descripcion_rango(TextBox4, Label8, "NUMFAMILIA", "FAMILIA", "DESFAMILIA", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox5_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox5.Validated
+        Mensaje(funcion.descripcion_rango(TextBox5, Label10, "NUMLINEA", "LINEA", "DESLINEA", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox6_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox6.Validated
+        Mensaje(funcion.descripcion_rango(TextBox6, Label12, "NUMLINEA", "LINEA", "DESLINEA", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox7_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox7.Validated
+        Mensaje(funcion.descripcion_rango(TextBox7, Label14, "NUMRUBRO", "RUBRO", "DESRUBRO", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox8_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox8.Validated
+        Mensaje(funcion.descripcion_rango(TextBox8, Label16, "NUMRUBRO", "RUBRO", "DESRUBRO", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox9_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox9.Validated
+        Mensaje(funcion.descripcion_rango(TextBox9, Label18, "NUMSUCURSAL", "SUCURSAL", "DESSUCURSAL", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox10_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox10.Validated
+        Mensaje(funcion.descripcion_rango(TextBox10, Label20, "NUMSUCURSAL", "SUCURSAL", "DESSUCURSAL", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox11_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox11.Validated
+        Mensaje(funcion.descripcion_rango(TextBox11, Label22, "NUMMEDIDA", "UNIDADMEDIDA", "DESMEDIDA", EmpCodigo), Nothing)
+    End Sub
+
+    Private Sub TextBox12_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox12.Validated
+        Mensaje(funcion.descripcion_rango(TextBox12, Label24, "NUMMEDIDA", "UNIDADMEDIDA", "DESMEDIDA", EmpCodigo), Nothing)
+    End Sub
+
+    ''' <summary>An account that does not exist or takes no entries is cleared, and the focus stays on it.</summary>
+    Private Sub TxtConta1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtConta1.Validated
+        If Val(TxtConta1.Cuenta) <> 0 Then
+            Dim cod As Long = funcion.Validar_Tabla("CODPLANCUENTA", "PLANCUENTAS", "NUMPLANCUENTA", TxtConta1.Cuenta, EmpCodigo & "  and asentable = 1")
+            If cod <> 0 Then
+                TxtConta1.Tag = cod
+                Label26.Text = funcion.Descripcion_Tabla("DESPLANCUENTA", "PLANCUENTAS", "CODPLANCUENTA", CStr(cod), EmpCodigo)
+            Else
+                Mensaje("La cuenta contable no existe, ingrese otra")
+                TxtConta1.Cuenta = "0"
+                TxtConta1.Text = ""
+                TxtConta1.Mask = TxtConta1.Mask
+                TxtConta1.Focus()
+                Label26.Text = ""
+            End If
+        Else
+            TxtConta1.Tag = 0
+            Label26.Text = ""
+        End If
+    End Sub
+
+    ''' <summary>A new date brings the report currency's rate of that day.</summary>
+    Private Sub Fecha1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Fecha1.Validated
+        Mensaje(Fecha1.Mensaje, Nothing)
+        MonedaCotizacion()
+    End Sub
+#End Region
+
+#Region "Informe"
+
+    Private Color1 As String
+    Private Color2 As String
+    Private canDecimales As Integer
+    Private condicion As String = ""
+    Private condicionSucursal As String = ""
+    Private orden As String = ""
+
+    Private Sub cargarcombobox()
+        FlatComboBox3.Items.Clear()
+        FlatComboBox3.Items.Add("CODIGO")
+        FlatComboBox3.Items.Add("DESCRIPCION")
+    End Sub
+
+    ''' <summary>F9 opens the product search.</summary>
+    Private Sub Opciones(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.F9 Then
+            Buscar_TablaF9("PRODUCTOS", "DESPRODUCTO", "CODPRODUCTO", "CODIGOBARRA", "Buscar Productos", "", "", "", "ISNULL(CODIGOORIGINAL,'')", "Código Original", "ISNULL(CONVERT(VARCHAR, FECHAINGRESO, 103),'')", "Ingreso", "", "", "", "", "", 1)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Stops at the first reversed range (both ends filled) and at a report with no currency or
+    ''' rate, with its message.
+    ''' </summary>
+    Private Function Validaciones() As Boolean
+        For Each par As TextBox() In {New TextBox() {TextBox9, TextBox10}, New TextBox() {TextBox1, TextBox2}, New TextBox() {TextBox3, TextBox4},
+                                      New TextBox() {TextBox5, TextBox6}, New TextBox() {TextBox7, TextBox8}, New TextBox() {TextBox11, TextBox12},
+                                      New TextBox() {TextBox13, TextBox14}, New TextBox() {TextBox15, TextBox16}, New TextBox() {TextBox17, TextBox18}}
+            Dim mensaje As String = funcion.validacion_rango_informe(par(0), par(1))
+            If mensaje <> "0" Then
+                Principal.Mensaje(mensaje)
+                par(1).Focus()
+                Return False
+            End If
+        Next
+        If Val(TxtConta1.Cuenta) <> 0 And Val(TxtConta2.Cuenta) <> 0 And Val(TxtConta2.Cuenta) < Val(TxtConta1.Cuenta) Then
+            Principal.Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
+            TxtConta2.Focus()
+            Return False
+        End If
+        If TextBox19.Text.Trim = "" Or TxtMoneda1.Text.Trim = "" Then
+            Principal.Mensaje("Debe ingresar una moneda y su cotizacion para el informe")
+            TextBox19.Focus()
+            Return False
+        End If
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' The product ranges (P, F, L, R, UM, CP, SC, MC and the account PL) in condicion, the branch
+    ''' range (S) in condicionSucursal, and the order of FlatComboBox3.
+    ''' </summary>
+    Private Sub ArmarCondicion()
+        condicion = funcion.armar_condiciones_informe("", "P.CODIGOBARRA", TextBox1, TextBox2, 20, 0)
+        condicion = funcion.armar_condiciones_informe(condicion, "F.NUMFAMILIA", TextBox3, TextBox4, 10, 0)
+        condicion = funcion.armar_condiciones_informe(condicion, "L.NUMLINEA", TextBox5, TextBox6, 10, 0)
+        condicion = funcion.armar_condiciones_informe(condicion, "R.NUMRUBRO", TextBox7, TextBox8, 10, 0)
+        condicion = funcion.armar_condiciones_informe(condicion, "UM.NUMMEDIDA", TextBox11, TextBox12, 10, 0)
+        condicion = funcion.armar_condiciones_informe(condicion, "CP.NUMCATEGORIA", TextBox13, TextBox14, 10, 0)
+        condicion = funcion.armar_condiciones_informe(condicion, "SC.NUMSUBCATEGORIA", TextBox15, TextBox16, 10, 0)
+        condicion = funcion.armar_condiciones_informe(condicion, "MC.NUMMARCA", TextBox17, TextBox18, 10, 0)
+        If Val(TxtConta1.Cuenta) <> 0 Then condicion &= " AND PL.NUMPLANCUENTA >= " & TxtConta1.Cuenta & " "
+        If Val(TxtConta2.Cuenta) <> 0 Then condicion &= " AND PL.NUMPLANCUENTA <= " & TxtConta2.Cuenta & " "
+        condicionSucursal = funcion.armar_condiciones_informe("", "S.NUMSUCURSAL", TextBox9, TextBox10, 10, 0)
+        If FlatComboBox3.SelectedItem = "DESCRIPCION" Then
+            orden = ", DESPRODUCTO"
+        ElseIf RadioButton2.Checked Then
+            orden = ", CODIGOBARRAORDEN"
+        Else
+            orden = ", CODIGOBARRA"
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Shows the stock of the ranges valued at the last cost (Ultimo Costo) or the average cost,
+    ''' in the report currency; Mostrar Stock Cero keeps the products with no stock, Mostrar
+    ''' Resumen gives one row a branch.
+    ''' </summary>
+    Private Sub infStockValorizado()
+        Dim titulo As Byte
+        If FlatCheckBox1.Checked = True Then titulo = 1 Else titulo = 0
+
+        Ver = New VerInformes
+        reporte = New Reportes.infStockValorizado
+        reporte.SetDataSource(informe.InfStockValorizado(TextBox19.Tag, Label21.Text, TxtMoneda1.Text, canDecimales, Fecha1.FechaCadena, Label18.Text, Label20.Text,
+                                                         condicion, condicionSucursal, orden, RadioButton4.Checked, FlatCheckBox2.Checked, FlatCheckBox3.Checked, titulo))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
+
+#End Region
+
 End Class
 End Namespace
