@@ -156,7 +156,7 @@ Partial Public Class GeneracionGarantia
     Private Sub cmdGrabar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdGrabar.Click
         Dim garantias As DataTable = CType(dgDetalle.DataSource, DataTable)
         If garantias Is Nothing Then Exit Sub
-        dgDetalle.EndEdit(Nothing, dgDetalle.CurrentRowIndex, False)
+        BindingContext(garantias).EndCurrentEdit()
         Dim desde As Date = CDate(TextBox5.Text)
         Dim generadas As Integer = 0
         For Each fila As DataRow In garantias.Select("CODVTAGARANTIA = 0")
