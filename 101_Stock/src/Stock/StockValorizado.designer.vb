@@ -768,28 +768,32 @@ Partial Class StockValorizado
         '
         Me.TopLeftColor.Location = New System.Drawing.Point(12, 402)
         Me.TopLeftColor.Name = "TopLeftColor"
-        Me.TopLeftColor.Size = New System.Drawing.Size(50, 20)
+        Me.TopLeftColor.Size = New System.Drawing.Size(12, 12)
+        Me.TopLeftColor.TextDisplayed = False
         Me.TopLeftColor.TabIndex = 77
         '
         'BottomRightColor
         '
         Me.BottomRightColor.Location = New System.Drawing.Point(72, 402)
         Me.BottomRightColor.Name = "BottomRightColor"
-        Me.BottomRightColor.Size = New System.Drawing.Size(50, 20)
+        Me.BottomRightColor.Size = New System.Drawing.Size(12, 12)
+        Me.BottomRightColor.TextDisplayed = False
         Me.BottomRightColor.TabIndex = 78
         '
         'ColorPicker1
         '
         Me.ColorPicker1.Location = New System.Drawing.Point(132, 402)
         Me.ColorPicker1.Name = "ColorPicker1"
-        Me.ColorPicker1.Size = New System.Drawing.Size(50, 20)
+        Me.ColorPicker1.Size = New System.Drawing.Size(12, 12)
+        Me.ColorPicker1.TextDisplayed = False
         Me.ColorPicker1.TabIndex = 79
         '
         'ColorPicker3
         '
         Me.ColorPicker3.Location = New System.Drawing.Point(192, 402)
         Me.ColorPicker3.Name = "ColorPicker3"
-        Me.ColorPicker3.Size = New System.Drawing.Size(50, 20)
+        Me.ColorPicker3.Size = New System.Drawing.Size(12, 12)
+        Me.ColorPicker3.TextDisplayed = False
         Me.ColorPicker3.TabIndex = 80
         '
         'cmdMostrar
