@@ -2,11 +2,16 @@ Imports System.Data.SqlClient
 Imports Stock
 Imports Xunit
 
+<CollectionDefinition("Tablas")>
+Public Class TablasCollection
+    Implements ICollectionFixture(Of SqlServerFixture)
+End Class
+
 ''' <summary>
 ''' Archivos > Tablas: each menu item opens its screen from the main window, and the screen writes
 ''' its table on the SQL Server stand-in.
 ''' </summary>
-<Collection("SqlServer")>
+<Collection("Tablas")>
 Public Class TablasTests
 
     Private ReadOnly servidor As SqlServerFixture
