@@ -23,6 +23,7 @@ Namespace WinPopup
         Public Sub New()
             MyBase.New()
             BorderStyle = BorderStyle.FixedSingle
+            Visible = False
             lblTitulo.Font = New Font(Font, FontStyle.Bold)
             Controls.Add(lblMensaje)
             Controls.Add(lblTitulo)
