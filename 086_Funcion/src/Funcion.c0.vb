@@ -28,4 +28,45 @@ Partial Public Class Funcion
                       "ISNULL(ASENTABLE, 0) AS ASENTABLE FROM " & nombre_tabla & " WHERE " & campo_empresa & " = @EMPRESA ORDER BY " & If(orden = 0, "NUMCODIGO", "DESCRIPCION"), CLng(Val(codigo_empresa)))
     End Function
 
+    ''' <summary>
+    ''' Stock > Configuración > Ejecutar Script: runs Script.sql beside the program (and this library) on
+    ''' the database, batch by batch (the batches part at lines that hold only GO), in one transaction.
+    ''' False, with nothing kept, when the file is missing or a batch fails.
+    ''' </summary>
+    Public Function EjecutarScript() As Boolean
+        Dim archivo As String = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location), "Script.sql")
+        If Not System.IO.File.Exists(archivo) Then Return False
+        Dim lotes() As String = System.Text.RegularExpressions.Regex.Split(System.IO.File.ReadAllText(archivo), "^\s*GO\s*$", System.Text.RegularExpressions.RegexOptions.Multiline Or System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+        Dim aux As New BD.ABD
+        Dim conn = aux.Abrir()
+        Dim tran As SqlTransaction = conn.BeginTransaction()
+        Try
+            For Each lote As String In lotes
+                If lote.Trim <> "" Then Call New SqlCommand(lote, conn, tran).ExecuteNonQuery()
+            Next
+            tran.Commit()
+            Return True
+        Catch ex As Exception
+            tran.Rollback()
+            Return False
+        Finally
+            aux.Cerrar(conn)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The kinds of transaction of the sales (TIPOTRANSACCION) for the configuration's list: Codigo and Nombre.
+    ''' </summary>
+    Public Function TipoTransaccion() As DataTable
+        Return Generar_dt("SELECT CODTIPOTRANSACCION AS Codigo, RTRIM(DESTIPOTRANSACCION) AS Nombre FROM TIPOTRANSACCION ORDER BY NUMTIPOTRANSACCION")
+    End Function
+
+    ''' <summary>
+    ''' The presence indicators of the electronic documents (INDICADORPRESENCIA) for the configuration's
+    ''' list: Codigo and Nombre.
+    ''' </summary>
+    Public Function IndicadorPresencia() As DataTable
+        Return Generar_dt("SELECT CODINDICADORPRESENCIA AS Codigo, RTRIM(DESINDICADORPRESENCIA) AS Nombre FROM INDICADORPRESENCIA ORDER BY NUMINDICADORPRESENCIA")
+    End Function
+
 End Class

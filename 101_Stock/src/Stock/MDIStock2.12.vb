@@ -19,7 +19,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub AProveedorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AProveedorToolStripMenuItem.Click
-        Dim buscar As New RangoResumenCompras
+        Dim buscar As New RangoResumenCompraProvLab
         ModuloCodigo = "Resumen de Compras a Proveedor"
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = False Then
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
@@ -102,7 +102,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub SistemaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SistemaToolStripMenuItem.Click
-        Dim entrar As New Configuracion
+        Dim entrar As New ConfiguracionSistema
         If UsuNivel = 1 Then
             entrar.ShowDialog()
         End If
@@ -147,7 +147,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub CargarMódulosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CargarMódulosToolStripMenuItem.Click
-        Dim buscar As New Modulos
+        Dim buscar As New ModuloSistema
         ModuloCodigo = "MODULOS"
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = False Then
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
@@ -179,7 +179,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub CargaToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles CargaToolStripMenuItem3.Click
-        Dim buscar As New ControlCargaOrden
+        Dim buscar As New RangoControlCargaOrdenesCompra
         ModuloCodigo = "Control de Carga de Orden"
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = False Then
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")

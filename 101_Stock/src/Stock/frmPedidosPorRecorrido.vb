@@ -59,10 +59,12 @@ Partial Public Class frmPedidosPorRecorrido
             "order by VENDEDOR, p.fecgra"
 
     Dim intOpcion As Integer
+    ''' <summary>The documents counted: the orders here, the sales in frmVentasPorRecorrido.</summary>
+    Protected tabla As String = "presupuestoventas"
 
     Private Sub ActualizarInformacion()
         Dim qVenta As String = "select count(p.FECGRA) as " &
-            "Fecha from presupuestoventas p join VENDEDOR v on v.CODVENDEDOR = p.CODVENDEDOR join CLIENTES c on c.CODCLIENTE = p.CODCLIENTE " &
+            "Fecha from " & tabla & " p join VENDEDOR v on v.CODVENDEDOR = p.CODVENDEDOR join CLIENTES c on c.CODCLIENTE = p.CODCLIENTE " &
             "where p.GPS_LATITUD is not null and FECHAENVIO is not null " &
             "AND p.FECGRA BETWEEN CAST('@1' AS DATETIME) AND CAST('@2' AS DATETIME) @3 @4 " &
             "/*group by p.FECGRA order by VENDEDOR, p.fecgra*/"
@@ -78,7 +80,7 @@ Partial Public Class frmPedidosPorRecorrido
         ' 332. A SUM over no rows is NULL, which makes the whole expression NULL. CAST to numeric
         ' without precision uses scale 0, so decimals are dropped.
         Dim qImporteTotal As String = "select cast(SUM(TOTALEXENTA)+SUM(TOTALGRAVADA)+SUM(TOTALIVA) - SUM(TOTALDESCUENTO) as numeric) as " &
-            "Importe from presupuestoventas p join VENDEDOR v on v.CODVENDEDOR = p.CODVENDEDOR join CLIENTES c on c.CODCLIENTE = p.CODCLIENTE " &
+            "Importe from " & tabla & " p join VENDEDOR v on v.CODVENDEDOR = p.CODVENDEDOR join CLIENTES c on c.CODCLIENTE = p.CODCLIENTE " &
             "where p.GPS_LATITUD is not null and FECHAENVIO is not null " &
             "AND p.FECGRA BETWEEN CAST('@1' AS DATETIME) AND CAST('@2' AS DATETIME) @3 @4 " &
             "/*group by p.FECGRA order by VENDEDOR, p.fecgra*/"

@@ -362,5 +362,9 @@ Partial Public Class frmVentasPorEnvio
         End If
     End Sub
 
+    ''' <summary>Mostrar counts again with the filters as they stand.</summary>
+    Private Sub btnMostrar_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ActualizarInformacion()
+    End Sub
 End Class
 End Namespace

@@ -1,0 +1,39 @@
+Namespace Reportes
+''' <summary>
+''' The report of the Configuración de Stock screen (VentasConfig): the configuration of the company.
+''' </summary>
+Public Class infVentasConfig
+    Inherits CrystalDecisions.CrystalReports.Engine.ReportClass
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    Public Overrides Property ResourceName() As String
+        Get
+            Return "infVentasConfig.rpt"
+        End Get
+        Set
+            'Do nothing
+        End Set
+    End Property
+
+    Public Overrides Property NewGenerator() As Boolean
+        Get
+            Return True
+        End Get
+        Set
+            'Do nothing
+        End Set
+    End Property
+
+    Public Overrides Property FullResourceName() As String
+        Get
+            Return "Reportes.infVentasConfig.rpt"
+        End Get
+        Set
+            'Do nothing
+        End Set
+    End Property
+End Class
+End Namespace
