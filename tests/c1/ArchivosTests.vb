@@ -42,7 +42,7 @@ Public Class ArchivosTests
     ''' <summary>
     ''' Clicks the button; a confirmation (frmMensaje) that the click shows is answered Yes.
     ''' </summary>
-    Private Shared Sub Pulsar(ByVal boton As Button)
+    Private Shared Sub Pulsar(ByVal boton As Control)
         Using reloj As New Timer With {.Interval = 200}
             AddHandler reloj.Tick, Sub()
                                        For Each abierto In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToArray()
@@ -50,7 +50,12 @@ Public Class ArchivosTests
                                        Next
                                    End Sub
             reloj.Start()
-            boton.PerformClick()
+            If TypeOf boton Is Button Then
+                CType(boton, Button).PerformClick()
+            Else
+                ' A picture that serves as a button: its click as the mouse gives it.
+                GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(boton, {EventArgs.Empty})
+            End If
         End Using
         Application.DoEvents()
     End Sub
@@ -272,6 +277,86 @@ Public Class ArchivosTests
         Pulsar(descuento.cmdGrabar)
         Assert.Equal(15D, CDec(Valor("SELECT PORCENTAJEDESCUENTO FROM DESCUENTOPRODUCTO WHERE NUMDESCUENTO = 'D1' AND CODEMPRESA = 1")))
         descuento.Close()
+    End Sub
+
+    <Fact>
+    Public Sub PrioridadDePrecios_DesdeElMenu_GrabaLaPrioridadConSuOrden()
+        Sesion.Abrir()
+        Dim prioridad = CType(Sesion.Pulsar("PrioridadDePreciosToolStripMenuItem"), PrecioPrioridad)
+        Pulsar(prioridad.cmdNuevo)
+        prioridad.TextBox2.Text = "P1"
+        prioridad.TextBox3.Text = "MOSTRADOR"
+        prioridad.TextBox4.Text = "3"
+        Pulsar(prioridad.cmdGrabar)
+        Assert.Equal(3D, CDec(Valor("SELECT ORDEN FROM PRECIOPRIORIDAD WHERE NUMPRIORIDAD = 'P1' AND CODEMPRESA = 1")))
+        prioridad.Close()
+    End Sub
+
+    <Fact>
+    Public Sub UnidadDeMedida_DesdeElMenu_GrabaLaUnidad()
+        Sesion.Abrir()
+        Dim unidad = CType(Sesion.Pulsar("UnidadDeMedidaToolStripMenuItem"), UnidadMedida)
+        Pulsar(unidad.cmdNuevo)
+        unidad.TextBox2.Text = "KG"
+        unidad.TextBox3.Text = "KILOGRAMO"
+        Pulsar(unidad.cmdGrabar)
+        Assert.Equal("KILOGRAMO", Valor("SELECT RTRIM(DESMEDIDA) FROM UNIDADMEDIDA WHERE NUMMEDIDA = 'KG' AND CODEMPRESA = 1"))
+        unidad.Close()
+    End Sub
+
+    ''' <summary>
+    ''' An active product with its VAT, a price list, a customer type, a currency and a priority for the price screens.
+    ''' </summary>
+    Private Sub ProductoConLista()
+        Valor("IF NOT EXISTS (SELECT 1 FROM PRODUCTOS WHERE CODPRODUCTO = 9999) BEGIN " &
+              "INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO, PRODUCTOACTIVO, CODIVA) VALUES (9999, 1, 'PRECIOS', 'PRODUCTO CON PRECIOS', 1, 95) " &
+              "INSERT INTO IVA (CODIVA, CODEMPRESA, NUMIVA, DESIVA, COHEFICIENTE) VALUES (95, 1, '95', 'IVA 95', 1) " &
+              "INSERT INTO TIPOLISTA (CODLISTA, CODEMPRESA, NUMLISTA, DESLISTA) VALUES (95, 1, '95', 'LISTA 95') " &
+              "INSERT INTO TIPOCLIENTE (CODTIPOCLIENTE, CODEMPRESA, NUMTIPOCLIENTE, DESTIPOCLIENTE) VALUES (95, 1, '95', 'TIPO 95') " &
+              "INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA) VALUES (95, 1, '95', 'MONEDA 95') " &
+              "INSERT INTO PRECIOPRIORIDAD (CODPRIORIDAD, CODEMPRESA, NUMPRIORIDAD, DESPRIORIDAD, ORDEN) VALUES (95, 1, '95', 'PRIORIDAD 95', 9) END")
+    End Sub
+
+    ''' <summary>Moves the screen through its products until it shows the one of that code.</summary>
+    Private Shared Sub IrAlProducto(ByVal pantalla As Form, ByVal codigoBarra As String)
+        Dim caja = pantalla.Controls.Find("TextBox1", True).Single()
+        Pulsar(Boton(pantalla, "cmdPrimero"))
+        For i As Integer = 1 To 50
+            If caja.Text.Trim = codigoBarra Then Exit For
+            Pulsar(Boton(pantalla, "cmdSiguiente"))
+        Next
+        Assert.Equal(codigoBarra, caja.Text.Trim)
+    End Sub
+
+    <Fact>
+    Public Sub PorcentajePorProducto_DesdeElMenu_GrabaElPorcentajeDeLaLista()
+        ProductoConLista()
+        Sesion.Abrir()
+        Dim mantenimiento = CType(Sesion.Pulsar("PorcentajePorProductoToolStripMenuItem"), MantenimientoProductos)
+        IrAlProducto(mantenimiento, "PRECIOS")
+        ' The list and the customer type as their boxes' lookups leave them.
+        mantenimiento.TextBox6.Text = "95" : mantenimiento.TextBox6.Tag = 95
+        mantenimiento.TextBox3.Text = "95" : mantenimiento.TextBox3.Tag = 95
+        mantenimiento.TxtMoneda3.TextoSQL("20")
+        Pulsar(mantenimiento.cmdGrabarPre)
+        Assert.Equal(20D, CDec(Valor("SELECT PORCENTAJE FROM LISTAPRODUCTO WHERE CODPRODUCTO = 9999 AND CODLISTA = 95 AND CODTIPOCLIENTE = 95")))
+        mantenimiento.Close()
+    End Sub
+
+    <Fact>
+    Public Sub MantenimientoDePrecios_DesdeElMenu_GrabaElPrecioDeLaLista()
+        ProductoConLista()
+        Sesion.Abrir()
+        Dim precios = CType(Sesion.Pulsar("MantenimientoDePreciosToolStripMenuItem"), MantenimientoPrecio)
+        IrAlProducto(precios, "PRECIOS")
+        precios.ComboBox1.SelectedValue = 95D
+        precios.ComboBox2.SelectedValue = 1D
+        precios.ComboBox3.SelectedValue = 95D
+        precios.ComboBox4.SelectedValue = 95D
+        precios.TextBox3.Text = "15000"
+        Pulsar(precios.cmdGrabarPre)
+        Assert.Equal(15000D, CDec(Valor("SELECT PRECIOVENTA FROM PRECIO WHERE CODPRODUCTO = 9999 AND CODLISTA = 95 AND CODSUCURSAL = 1 AND CODMONEDA = 95")))
+        precios.Close()
     End Sub
 
 End Class

@@ -212,10 +212,26 @@ CREATE TABLE TIPOOPERACIONDE (
 GO
 
 -- The product screen's price grid: the prices (PrecioVenta.CargarPrecio) in the company's rates
--- (Funcion.Moneda_Cotizacion).
+-- (Funcion.Moneda_Cotizacion); a price saved on a list (Mantenimiento de Precios) keeps the list
+-- it derives from; the percentage of each list for a product (Porcentaje por producto).
 CREATE TABLE PRECIO (
     CODPRODUCTO NUMERIC(18,0) NOT NULL,
-    CODUSUARIO NUMERIC(18,0)
+    CODUSUARIO NUMERIC(18,0),
+    CODLISTABASE NUMERIC(18,0),
+    PORCENTAJE NUMERIC(18,5),
+    REDONDEO INT,
+    ESTADO INT
+)
+GO
+
+CREATE TABLE LISTAPRODUCTO (
+    CODPRODUCTO NUMERIC(18,0) NOT NULL,
+    CODLISTA NUMERIC(18,0) NOT NULL,
+    CODTIPOCLIENTE NUMERIC(18,0),
+    CODEMPRESA NUMERIC(18,0),
+    PORCENTAJE NUMERIC(18,5),
+    CODUSUARIO NUMERIC(18,0),
+    FECGRA DATETIME
 )
 GO
 
