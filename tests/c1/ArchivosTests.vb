@@ -21,11 +21,6 @@ Public Class ArchivosTests
 
     Public Sub New(ByVal servidor As SqlServerFixture)
         Me.servidor = servidor
-        Principal.EmpCodigo = 1 : Principal.EmpDescripcion = "EMPRESA"
-        Principal.SucCodigo = 1 : Principal.UsuCodigo = 1 : Principal.NumSistemas = "2"
-        Principal.funcion = New Funcion.Funcion
-        Principal.informe = New SentInformes.Informes With {.empCodigo = 1, .empDescripcion = "EMPRESA"}
-        If Principal.MDI Is Nothing Then Principal.MDI = New MDIStock2
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -77,91 +72,86 @@ Public Class ArchivosTests
 
     <Fact>
     Public Sub Geografia_PaisDepartamentoCiudadZona_GrabanLaCadenaQueLasSucursalesBuscan()
-        Using pais As New Pais, departamento As New Departamento, ciudad As New Ciudad, zona As New Zona
-            pais.Show()
-            Alta(pais, "PY", "PARAGUAY")
-            departamento.Show()
-            Alta(departamento, "11", "CENTRAL", Sub() departamento.ComboBox1.SelectedIndex = 0)
-            ciudad.Show()
-            Alta(ciudad, "LUQ", "LUQUE", Sub() ciudad.ComboBox1.SelectedIndex = 0)
-            zona.Show()
-            Alta(zona, "Z1", "CENTRO", Sub() zona.ComboBox1.SelectedIndex = 0)
-            Assert.Equal("CENTRO / PARAGUAY / CENTRAL / LUQUE", Valor("SELECT RTRIM(Z.DESZONA)+' / '+RTRIM(P.DESPAIS)+' / '+RTRIM(D.DESDEPARTAMENTO)+' / '+RTRIM(C.DESCIUDAD) " &
-                                                                  "FROM ZONA Z, PAIS P, DEPARTAMENTO D, CIUDAD C WHERE C.CODDEPARTAMENTO = D.CODDEPARTAMENTO AND D.CODPAIS = P.CODPAIS AND Z.CODCIUDAD = C.CODCIUDAD AND Z.CODEMPRESA = 1"))
-            Pulsar(zona.cmdUltimo)
-            Assert.Equal("Z1", zona.TextBox1.Text)
-            Assert.Equal("LUQUE", zona.ComboBox1.Text)
-        End Using
+        Sesion.Abrir()
+        Dim pais = CType(Sesion.Pulsar("PaísToolStripMenuItem"), Pais)
+        Alta(pais, "PY", "PARAGUAY")
+        Dim departamento = CType(Sesion.Pulsar("DepartamentoToolStripMenuItem"), Departamento)
+        Alta(departamento, "11", "CENTRAL", Sub() departamento.ComboBox1.SelectedIndex = 0)
+        Dim ciudad = CType(Sesion.Pulsar("CiudadToolStripMenuItem"), Ciudad)
+        Alta(ciudad, "LUQ", "LUQUE", Sub() ciudad.ComboBox1.SelectedIndex = 0)
+        Dim zona = CType(Sesion.Pulsar("ZonaToolStripMenuItem"), Zona)
+        Alta(zona, "Z1", "CENTRO", Sub() zona.ComboBox1.SelectedIndex = 0)
+        Assert.Equal("CENTRO / PARAGUAY / CENTRAL / LUQUE", Valor("SELECT RTRIM(Z.DESZONA)+' / '+RTRIM(P.DESPAIS)+' / '+RTRIM(D.DESDEPARTAMENTO)+' / '+RTRIM(C.DESCIUDAD) " &
+                                                              "FROM ZONA Z, PAIS P, DEPARTAMENTO D, CIUDAD C WHERE C.CODDEPARTAMENTO = D.CODDEPARTAMENTO AND D.CODPAIS = P.CODPAIS AND Z.CODCIUDAD = C.CODCIUDAD AND Z.CODEMPRESA = 1"))
+        Pulsar(zona.cmdUltimo)
+        Assert.Equal("Z1", zona.TextBox1.Text)
+        Assert.Equal("LUQUE", zona.ComboBox1.Text)
     End Sub
 
     <Fact>
     Public Sub EstadoDelProducto_AltaModificacionYBaja()
-        Using estado As New EstadoProducto
-            estado.Show()
-            Alta(estado, "NU", "NUEVO")
-            Assert.Equal("NUEVO", Valor("SELECT DESESTADOPRODUCTO FROM ESTADOPRODUCTO WHERE NUMESTADOPRODUCTO = 'NU'"))
-            Pulsar(estado.cmdModificar)
-            estado.TextBox2.Text = "USADO"
-            Pulsar(estado.cmdGrabar)
-            Assert.Equal("USADO", Valor("SELECT DESESTADOPRODUCTO FROM ESTADOPRODUCTO WHERE NUMESTADOPRODUCTO = 'NU'"))
-            Pulsar(estado.cmdEliminar)
-            Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM ESTADOPRODUCTO")))
-        End Using
+        Sesion.Abrir()
+        Dim estado = CType(Sesion.Pulsar("EstadoDelProductoToolStripMenuItem"), EstadoProducto)
+        Alta(estado, "NU", "NUEVO")
+        Assert.Equal("NUEVO", Valor("SELECT DESESTADOPRODUCTO FROM ESTADOPRODUCTO WHERE NUMESTADOPRODUCTO = 'NU'"))
+        Pulsar(estado.cmdModificar)
+        estado.TextBox2.Text = "USADO"
+        Pulsar(estado.cmdGrabar)
+        Assert.Equal("USADO", Valor("SELECT DESESTADOPRODUCTO FROM ESTADOPRODUCTO WHERE NUMESTADOPRODUCTO = 'NU'"))
+        Pulsar(estado.cmdEliminar)
+        Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM ESTADOPRODUCTO")))
     End Sub
 
     <Fact>
     Public Sub ResponsableDeCompra_SeGuardaPorSuNumero()
-        Using responsable As New ResponsableCompra
-            responsable.Show()
-            Alta(responsable, "R1", "JUAN")
-            Alta(responsable, "R2", "PEDRO")
-            Pulsar(responsable.cmdPrimero)
-            Assert.Equal("R1", responsable.TextBox1.Text)
-            Assert.Equal("JUAN", responsable.TextBox2.Text)
-            Pulsar(responsable.cmdModificar)
-            responsable.TextBox2.Text = "JUAN PEREZ"
-            Pulsar(responsable.cmdGrabar)
-            Assert.Equal("JUAN PEREZ", Valor("SELECT DESRESPONSABLE FROM RESPONSABLE WHERE NUMRESPONSABLE = 'R1'"))
-        End Using
+        Sesion.Abrir()
+        Dim responsable = CType(Sesion.Pulsar("ResponsableDeCompraToolStripMenuItem"), ResponsableCompra)
+        Alta(responsable, "R1", "JUAN")
+        Alta(responsable, "R2", "PEDRO")
+        Pulsar(responsable.cmdPrimero)
+        Assert.Equal("R1", responsable.TextBox1.Text)
+        Assert.Equal("JUAN", responsable.TextBox2.Text)
+        Pulsar(responsable.cmdModificar)
+        responsable.TextBox2.Text = "JUAN PEREZ"
+        Pulsar(responsable.cmdGrabar)
+        Assert.Equal("JUAN PEREZ", Valor("SELECT DESRESPONSABLE FROM RESPONSABLE WHERE NUMRESPONSABLE = 'R1'"))
     End Sub
 
     <Fact>
     Public Sub CobradorYVendedor_GuardanElUsuarioQueCobraOVende()
-        Using cobrador As New Cobrador, vendedor As New Vendedor
-            cobrador.Show()
-            Alta(cobrador, "1", "COBRADOR UNO", Sub() cobrador.ComboBox1.Text = "ADMIN")
-            Assert.Equal(1L, CLng(Valor("SELECT USUARIO FROM COBRADOR WHERE NUMCOBRADOR = 1")))
-            vendedor.Show()
-            Alta(vendedor, "V1", "VENDEDOR UNO", Sub()
-                                                     vendedor.ComboBox1.Text = "ADMIN"
-                                                     vendedor.TextBox4.Text = (2.5D).ToString()
-                                                     vendedor.CheckBox1.Checked = True
-                                                 End Sub)
-            Assert.Equal(2.5D, CDec(Valor("SELECT PORCOMISION FROM VENDEDOR WHERE NUMVENDEDOR = 'V1'")))
-            Assert.Equal(1L, CLng(Valor("SELECT ESTADOVENDEDOR FROM VENDEDOR WHERE NUMVENDEDOR = 'V1'")))
-            Pulsar(vendedor.cmdPrimero)
-            Assert.Equal("ADMIN", vendedor.ComboBox1.Text)
-            Assert.True(vendedor.CheckBox1.Checked)
-        End Using
+        Sesion.Abrir()
+        Dim cobrador = CType(Sesion.Pulsar("CobradoToolStripMenuItem"), Cobrador)
+        Alta(cobrador, "1", "COBRADOR UNO", Sub() cobrador.ComboBox1.Text = "ADMIN")
+        Assert.Equal(1L, CLng(Valor("SELECT USUARIO FROM COBRADOR WHERE NUMCOBRADOR = 1")))
+        Dim vendedor = CType(Sesion.Pulsar("VendedorToolStripMenuItem"), Vendedor)
+        Alta(vendedor, "V1", "VENDEDOR UNO", Sub()
+                                                 vendedor.ComboBox1.Text = "ADMIN"
+                                                 vendedor.TextBox4.Text = (2.5D).ToString()
+                                                 vendedor.CheckBox1.Checked = True
+                                             End Sub)
+        Assert.Equal(2.5D, CDec(Valor("SELECT PORCOMISION FROM VENDEDOR WHERE NUMVENDEDOR = 'V1'")))
+        Assert.Equal(1L, CLng(Valor("SELECT ESTADOVENDEDOR FROM VENDEDOR WHERE NUMVENDEDOR = 'V1'")))
+        Pulsar(vendedor.cmdPrimero)
+        Assert.Equal("ADMIN", vendedor.ComboBox1.Text)
+        Assert.True(vendedor.CheckBox1.Checked)
     End Sub
 
     <Fact>
     Public Sub Iva_LaTasaConPrioridadEsLaUnica()
-        Using iva As New IVA
-            iva.Show()
-            Alta(iva, "10", "IVA 10%", Sub()
-                                          iva.TextBox3.Text = "10"
-                                          iva.TextBox4.Text = "11"
-                                          iva.CheckBox1.Checked = True
-                                      End Sub)
-            Alta(iva, "5", "IVA 5%", Sub()
-                                        iva.TextBox3.Text = "5"
-                                        iva.TextBox4.Text = "21"
-                                        iva.CheckBox1.Checked = True
-                                    End Sub)
-            Assert.Equal("5", Valor("SELECT RTRIM(NUMIVA) FROM IVA WHERE PRIORIDAD = 1"))
-            Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM IVA WHERE PRIORIDAD = 1")))
-        End Using
+        Sesion.Abrir()
+        Dim iva = CType(Sesion.Pulsar("IVAToolStripMenuItem"), IVA)
+        Alta(iva, "10", "IVA 10%", Sub()
+                                      iva.TextBox3.Text = "10"
+                                      iva.TextBox4.Text = "11"
+                                      iva.CheckBox1.Checked = True
+                                  End Sub)
+        Alta(iva, "5", "IVA 5%", Sub()
+                                    iva.TextBox3.Text = "5"
+                                    iva.TextBox4.Text = "21"
+                                    iva.CheckBox1.Checked = True
+                                End Sub)
+        Assert.Equal("5", Valor("SELECT RTRIM(NUMIVA) FROM IVA WHERE PRIORIDAD = 1"))
+        Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM IVA WHERE PRIORIDAD = 1")))
     End Sub
 
     <Fact>
@@ -170,34 +160,32 @@ Public Class ArchivosTests
               "INSERT INTO DEPARTAMENTO (CODDEPARTAMENTO, CODEMPRESA, NUMDEPARTAMENTO, DESDEPARTAMENTO, CODPAIS) VALUES (90, 1, 'BA', 'BUENOS AIRES', 90) " &
               "INSERT INTO CIUDAD (CODCIUDAD, CODEMPRESA, NUMCIUDAD, DESCIUDAD, CODDEPARTAMENTO) VALUES (90, 1, 'LP', 'LA PLATA', 90) " &
               "INSERT INTO ZONA (CODZONA, CODEMPRESA, NUMZONA, DESZONA, CODCIUDAD) VALUES (90, 1, 'ZP', 'ZONA PROVEEDOR', 90)")
-        Using proveedor As New Proveedor
-            proveedor.Show()
-            Alta(proveedor, "P1", "DISTRIBUIDORA SA", Sub()
-                                                         proveedor.TextBox5.Text = "80000001-1"
-                                                         proveedor.ComboBox1.SelectedValue = 90D
-                                                         proveedor.CheckBox1.Checked = True
-                                                     End Sub)
-            Assert.Equal("80000001-1", Valor("SELECT RUC FROM PROVEEDOR WHERE NUMPROVEEDOR = 'P1'"))
-            Assert.Equal(1L, CLng(Valor("SELECT EXENTO FROM PROVEEDOR WHERE NUMPROVEEDOR = 'P1'")))
-            Pulsar(proveedor.cmdPrimero)
-            Assert.Equal("DISTRIBUIDORA SA", proveedor.TextBox2.Text)
-        End Using
+        Sesion.Abrir()
+        Dim proveedor = CType(Sesion.Pulsar("ProveedorToolStripMenuItem1"), Proveedor)
+        Alta(proveedor, "P1", "DISTRIBUIDORA SA", Sub()
+                                                     proveedor.TextBox5.Text = "80000001-1"
+                                                     proveedor.ComboBox1.SelectedValue = 90D
+                                                     proveedor.CheckBox1.Checked = True
+                                                 End Sub)
+        Assert.Equal("80000001-1", Valor("SELECT RUC FROM PROVEEDOR WHERE NUMPROVEEDOR = 'P1'"))
+        Assert.Equal(1L, CLng(Valor("SELECT EXENTO FROM PROVEEDOR WHERE NUMPROVEEDOR = 'P1'")))
+        Pulsar(proveedor.cmdPrimero)
+        Assert.Equal("DISTRIBUIDORA SA", proveedor.TextBox2.Text)
     End Sub
 
     <Fact>
     Public Sub ListaDePrecios_TomaLaMonedaYLaListaBase()
         Valor("INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA) VALUES (1, 1, '1', 'GUARANIES')")
-        Using lista As New TipoListaPrecio
-            lista.Show()
-            Alta(lista, "1", "CONTADO", Sub() lista.ComboBox1.SelectedIndex = 0)
-            Alta(lista, "2", "CREDITO", Sub()
-                                           lista.ComboBox1.SelectedIndex = 0
-                                           lista.ComboBox2.Text = "CONTADO"
-                                           lista.TextBox3.Text = (10.5D).ToString()
-                                       End Sub)
-            Assert.Equal(10.5D, CDec(Valor("SELECT PORCENTAJE FROM TIPOLISTA WHERE NUMLISTA = '2'")))
-            Assert.Equal(CDec(Valor("SELECT CODLISTA FROM TIPOLISTA WHERE NUMLISTA = '1'")), CDec(Valor("SELECT CODLISTABASE FROM TIPOLISTA WHERE NUMLISTA = '2'")))
-        End Using
+        Sesion.Abrir()
+        Dim lista = CType(Sesion.Pulsar("ListaDePreciosToolStripMenuItem1"), TipoListaPrecio)
+        Alta(lista, "1", "CONTADO", Sub() lista.ComboBox1.SelectedIndex = 0)
+        Alta(lista, "2", "CREDITO", Sub()
+                                       lista.ComboBox1.SelectedIndex = 0
+                                       lista.ComboBox2.Text = "CONTADO"
+                                       lista.TextBox3.Text = (10.5D).ToString()
+                                   End Sub)
+        Assert.Equal(10.5D, CDec(Valor("SELECT PORCENTAJE FROM TIPOLISTA WHERE NUMLISTA = '2'")))
+        Assert.Equal(CDec(Valor("SELECT CODLISTA FROM TIPOLISTA WHERE NUMLISTA = '1'")), CDec(Valor("SELECT CODLISTABASE FROM TIPOLISTA WHERE NUMLISTA = '2'")))
     End Sub
 
     <Fact>
@@ -205,50 +193,48 @@ Public Class ArchivosTests
         Valor("INSERT INTO TIPOCLIENTE (CODTIPOCLIENTE, CODEMPRESA, NUMTIPOCLIENTE, DESTIPOCLIENTE) VALUES (70, 1, '70', 'MINORISTA') " &
               "INSERT INTO TIPOLISTA (CODLISTA, CODEMPRESA, NUMLISTA, DESLISTA) VALUES (70, 1, '70', 'LISTA CLIENTES') " &
               "INSERT INTO ZONA (CODZONA, CODEMPRESA, NUMZONA, DESZONA) VALUES (70, 1, 'Z70', 'ZONA CLIENTES')")
-        Using cliente As New Cliente
-            cliente.Show()
-            Pulsar(cliente.cmdNuevo)
-            cliente.TextBox1.Text = "C100"
-            cliente.TextBox2.Text = "ANA"
-            cliente.TextBox3.Text = "GONZALEZ"
-            cliente.TextBox5.Text = "1234567-8"
-            ' The codes as their boxes' lookups leave them.
-            cliente.TextBox19.Tag = 70
-            cliente.TextBox6.Tag = 70
-            cliente.TextBox22.Tag = 70
-            cliente.CheckBox6.Checked = True
-            cliente.CheckBox10.Checked = True
-            Pulsar(cliente.cmdGrabar)
-            Assert.Equal("1234567-8", Valor("SELECT RUC FROM CLIENTES WHERE NUMCLIENTE = 'C100'"))
-            Assert.Equal("1000100", Valor("SELECT FRECUENCIA FROM CLIENTES WHERE NUMCLIENTE = 'C100'"))
-            Pulsar(cliente.cmdPrimero)
-            Assert.Equal("GONZALEZ", cliente.TextBox3.Text)
-            Assert.Equal("MINORISTA", cliente.Label74.Text)
-            Assert.True(cliente.CheckBox10.Checked)
-            Assert.False(cliente.CheckBox7.Checked)
-        End Using
+        Sesion.Abrir()
+        Dim cliente = CType(Sesion.Pulsar("ClienteToolStripMenuItem1"), Cliente)
+        Pulsar(cliente.cmdNuevo)
+        cliente.TextBox1.Text = "C100"
+        cliente.TextBox2.Text = "ANA"
+        cliente.TextBox3.Text = "GONZALEZ"
+        cliente.TextBox5.Text = "1234567-8"
+        ' The codes as their boxes' lookups leave them.
+        cliente.TextBox19.Tag = 70
+        cliente.TextBox6.Tag = 70
+        cliente.TextBox22.Tag = 70
+        cliente.CheckBox6.Checked = True
+        cliente.CheckBox10.Checked = True
+        Pulsar(cliente.cmdGrabar)
+        Assert.Equal("1234567-8", Valor("SELECT RUC FROM CLIENTES WHERE NUMCLIENTE = 'C100'"))
+        Assert.Equal("1000100", Valor("SELECT FRECUENCIA FROM CLIENTES WHERE NUMCLIENTE = 'C100'"))
+        Pulsar(cliente.cmdPrimero)
+        Assert.Equal("GONZALEZ", cliente.TextBox3.Text)
+        Assert.Equal("MINORISTA", cliente.Label74.Text)
+        Assert.True(cliente.CheckBox10.Checked)
+        Assert.False(cliente.CheckBox7.Checked)
     End Sub
 
     <Fact>
     Public Sub Producto_AltaYModificacion()
         Valor("INSERT INTO FAMILIA (CODFAMILIA, CODEMPRESA, NUMFAMILIA, DESFAMILIA) VALUES (60, 1, '60', 'ALMACEN')")
-        Using producto As New Producto
-            producto.Show()
-            Pulsar(producto.cmdNuevo)
-            producto.TextBox2.Text = "7790001"
-            producto.TextBox3.Text = "ARROZ"
-            ' The family as its box's lookup leaves it.
-            producto.TextBox5.Tag = 60
-            Pulsar(producto.cmdGrabar)
-            Assert.Equal(60D, CDec(Valor("SELECT CODFAMILIA FROM PRODUCTOS WHERE CODIGOBARRA = '7790001'")))
-            Assert.Equal("ARROZ", producto.TextBox3.Text)
-            Assert.Equal("ALMACEN", producto.Label22.Text)
-            Pulsar(producto.cmdModificar)
-            producto.TextBox3.Text = "ARROZ 1KG"
-            Pulsar(producto.cmdGrabar)
-            Assert.Equal("ARROZ 1KG", Valor("SELECT DESPRODUCTO FROM PRODUCTOS WHERE CODIGOBARRA = '7790001'"))
-            Assert.Equal(60D, CDec(Valor("SELECT CODFAMILIA FROM PRODUCTOS WHERE CODIGOBARRA = '7790001'")))
-        End Using
+        Sesion.Abrir()
+        Dim producto = CType(Sesion.Pulsar("ProductoToolStripMenuItem1"), Producto)
+        Pulsar(producto.cmdNuevo)
+        producto.TextBox2.Text = "7790001"
+        producto.TextBox3.Text = "ARROZ"
+        ' The family as its box's lookup leaves it.
+        producto.TextBox5.Tag = 60
+        Pulsar(producto.cmdGrabar)
+        Assert.Equal(60D, CDec(Valor("SELECT CODFAMILIA FROM PRODUCTOS WHERE CODIGOBARRA = '7790001'")))
+        Assert.Equal("ARROZ", producto.TextBox3.Text)
+        Assert.Equal("ALMACEN", producto.Label22.Text)
+        Pulsar(producto.cmdModificar)
+        producto.TextBox3.Text = "ARROZ 1KG"
+        Pulsar(producto.cmdGrabar)
+        Assert.Equal("ARROZ 1KG", Valor("SELECT DESPRODUCTO FROM PRODUCTOS WHERE CODIGOBARRA = '7790001'"))
+        Assert.Equal(60D, CDec(Valor("SELECT CODFAMILIA FROM PRODUCTOS WHERE CODIGOBARRA = '7790001'")))
     End Sub
 
     <Fact>
