@@ -6,7 +6,12 @@ Imports Xunit
 ''' Archivos > Tablas: each menu item opens its screen from the main window, and the screen writes
 ''' its table on the SQL Server stand-in.
 ''' </summary>
-<Collection("SqlServer")>
+<CollectionDefinition("Tablas")>
+Public Class TablasCollection
+    Implements ICollectionFixture(Of SqlServerFixture)
+End Class
+
+<Collection("Tablas")>
 Public Class TablasTests
 
     Private ReadOnly servidor As SqlServerFixture
