@@ -360,4 +360,29 @@ Public Class TablasTests
         End Using
     End Sub
 
+    ''' <summary>Colores > Reporte: the colours' range screen lists those between Desde and Hasta.</summary>
+    <Fact>
+    Public Sub Colores_ElRangoListaLosColoresEntreDesdeYHasta()
+        For Each color In {"A1", "B1", "C1"}
+            Valor("INSERT INTO COLOR (NUMCOLOR, CODEMPRESA, DESCOLOR) VALUES ('" & color & "', 1, 'COLOR " & color & "')")
+        Next
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim p = CType(Sesion.Pulsar("PRODUCTO4ToolStripMenuItem"), frmColor)
+            p.cmdReporte.PerformClick()
+            Dim rango = Application.OpenForms.OfType(Of RangoColor).Single()
+            rango.TextBox1.Text = "A1"
+            rango.TextBox2.Text = "B1"
+            rango.cmdMostrar.PerformClick()
+            Using lector As New IO.StreamReader(CType(Principal.reporte, CrystalDecisions.CrystalReports.Engine.ReportDocument).ExportToStream(CrystalDecisions.Shared.ExportFormatType.CharacterSeparatedValues))
+                Dim filas = lector.ReadToEnd()
+                Assert.Contains("B1,COLOR B1", filas)
+                Assert.DoesNotContain("C1,", filas)
+            End Using
+            Principal.Ver.Close()
+            rango.Close()
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
 End Class
