@@ -113,6 +113,35 @@ Public Class MovimientosTests
         Assert.Equal(antes + 5, CDec(Ejecutar("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 31 AND CODSUCURSAL = 1")))
     End Sub
 
+    ''' <summary>An adjustment down takes the quantity from the branch's stock; deleting it, as the screen shows it after saving, gives it back.</summary>
+    <Fact>
+    Public Sub Ajuste_EnMenosRestaDelStock_YAlEliminarloLoDevuelve()
+        Dim stock = Function() CDec(Ejecutar("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 31 AND CODSUCURSAL = 1"))
+        Dim antes As Decimal = stock()
+        Dim despuesDeGrabar As Decimal
+        Using New Cultura("es-PY")
+            Dim f As New Ajustes
+            Cerrando(Sub()
+                         f.Show()
+                         Application.DoEvents()
+                         f.cmdNuevo.PerformClick()
+                         Escribir(f.TextBox3, "AJU")
+                         Escribir(f.TextBox7, "1")
+                         f.RadioButton2.Checked = True
+                         Escribir(f.TextBox9, "3100")
+                         Escribir(f.TxtMoneda3, "2")
+                         f.txtFocus.Text = "linea"
+                         Evento(f.txtFocus, "OnGotFocus")
+                         f.cmdGrabar.PerformClick()
+                         despuesDeGrabar = stock()
+                         f.cmdEliminar.PerformClick()
+                         f.Close()
+                     End Sub)
+        End Using
+        Assert.Equal(antes - 2, despuesDeGrabar)
+        Assert.Equal(antes, stock())
+    End Sub
+
     <Fact>
     Public Sub OrdenCompra_GrabaLaOrdenConSusLineas_YNumeraDesdeElPuntoDeExpedicion()
         Using New Cultura("es-PY")
