@@ -73,4 +73,36 @@ Public Class VentasTests
         Assert.Equal(1000D, CDec(Valor("SELECT LIMCREDITO FROM CLIENTES WHERE CODCLIENTE = 72")))
     End Sub
 
+    ''' <summary>The company's currencies (1 GS, the default, and 2 US) with today's rates.</summary>
+    Private Sub Monedas()
+        Valor("IF NOT EXISTS (SELECT 1 FROM MONEDA WHERE CODMONEDA = 1) INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, PRIORIDAD) VALUES (1, 1, 'GS', 'GUARANIES', 1)")
+        Valor("IF NOT EXISTS (SELECT 1 FROM MONEDA WHERE CODMONEDA = 2) INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, PRIORIDAD) VALUES (2, 1, 'US', 'DOLARES', 0)")
+        Valor("DELETE FROM COTIZACION WHERE FECHAMOVIMIENTO = CONVERT(DATETIME, CONVERT(VARCHAR(10), GETDATE(), 103), 103)")
+        Valor("INSERT INTO COTIZACION (CODMONEDA, CODEMPRESA, FECHAMOVIMIENTO, FACTORVENTA, FACTORCOBRO) VALUES (1, 1, CONVERT(DATETIME, CONVERT(VARCHAR(10), GETDATE(), 103), 103), 1, 1)")
+        Valor("INSERT INTO COTIZACION (CODMONEDA, CODEMPRESA, FECHAMOVIMIENTO, FACTORVENTA, FACTORCOBRO) VALUES (2, 1, CONVERT(DATETIME, CONVERT(VARCHAR(10), GETDATE(), 103), 103), 7300, 7300)")
+    End Sub
+
+    <Fact>
+    Public Sub PresupuestoDeVentas_Nuevo_PreparaLaSucursalLaMonedaYSuCotizacionDelDia()
+        Monedas()
+        Dim visto As String = Nothing, mostrada As Boolean
+        Using pantalla As New PresupuestoLordalix
+            AddHandler pantalla.Shown, Sub() mostrada = True
+            Using reloj As New Timer With {.Interval = 300}
+                AddHandler reloj.Tick, Sub()
+                                           For Each abierto In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f IsNot pantalla).ToArray()
+                                               abierto.Close()
+                                           Next
+                                           If Not mostrada Then Exit Sub
+                                           reloj.Stop()
+                                           visto = $"{pantalla.TextBox17.Text}|{pantalla.TextBox6.Text}|{pantalla.TextBox6.Tag}|{pantalla.TxtMoneda1.TxtMonedaBase}|{pantalla.Fecha1.FechaCadena}"
+                                           pantalla.Close()
+                                       End Sub
+                reloj.Start()
+                pantalla.ShowDialog()
+            End Using
+        End Using
+        Assert.Equal($"1|GS|1|1|{Now:dd/MM/yyyy}", visto)
+    End Sub
+
 End Class
