@@ -5,7 +5,12 @@ Imports Xunit
 ''' The shared lookups and the audit rows, called as the data classes and the screens call them,
 ''' on the SQL Server stand-in with the seed's company 1, branch 1 and user 1 (ADMIN, level 1).
 ''' </summary>
-<Collection("SqlServer")>
+<CollectionDefinition("Funcion")>
+Public Class FuncionCollection
+    Implements ICollectionFixture(Of SqlServerFixture)
+End Class
+
+<Collection("Funcion")>
 Public Class FuncionTests
 
     Private ReadOnly servidor As SqlServerFixture

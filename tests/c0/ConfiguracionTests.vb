@@ -8,7 +8,12 @@ Imports Xunit
 ''' menu item opens its screen from the main window, and the screen writes or lists its rows on the
 ''' SQL Server stand-in.
 ''' </summary>
-<Collection("SqlServer")>
+<CollectionDefinition("Configuracion")>
+Public Class ConfiguracionCollection
+    Implements ICollectionFixture(Of SqlServerFixture)
+End Class
+
+<Collection("Configuracion")>
 Public Class ConfiguracionTests
 
     Private ReadOnly servidor As SqlServerFixture
