@@ -14,6 +14,8 @@ Public Module Sesion
     ''' <summary>Opens the session and shows a new main window (Principal.MDI).</summary>
     Public Function Abrir() As MDIStock2
         If Principal.MDI IsNot Nothing Then Principal.MDI.Dispose()
+        ' Principal's configuration reader connects once per program: made again, it reads this collection's stand-in.
+        GetType(Principal).GetField("objConfiguracion", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, New SentConfiguracion.Configuracion)
         Principal.NumSistemas = "2"
         Principal.Entrar = 1
         Principal.EmpCodigo = 1 : Principal.EmpDescripcion = "EMPRESA"
