@@ -272,7 +272,7 @@ namespace SqlServer
 
         // ---- variables ----
 
-        public static string ParamName(string name) => "@v_" + new string(name.TrimStart('@').Select(ch => char.IsLetterOrDigit(ch) ? ch : '_').ToArray()) + "_" + name.Length;
+        public static string ParamName(string name) => "@v_" + new string(name.TrimStart('@').ToUpperInvariant().Select(ch => char.IsLetterOrDigit(ch) ? ch : '_').ToArray()) + "_" + name.Length;
 
         Var Var(string name)
         {

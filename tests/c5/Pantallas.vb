@@ -1,5 +1,12 @@
 Imports System.Data.SqlClient
 Imports System.Reflection
+Imports Xunit
+
+''' <summary>c5's job tests run on their own stand-in database.</summary>
+<CollectionDefinition("c5")>
+Public Class C5Coleccion
+    Implements ICollectionFixture(Of SqlServerFixture)
+End Class
 
 ''' <summary>
 ''' For c5's job tests: SQL on the stand-in, a field's validation as the screens wire it, and a step that

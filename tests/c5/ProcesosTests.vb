@@ -5,7 +5,7 @@ Imports Xunit
 ''' Procesos (MDIStock2.8): each menu item's screen does its work on the stand-in. The sales, returns and
 ''' estimates to void are typed by voucher type and number, as the user does; the dialogs' questions get Yes.
 ''' </summary>
-<Collection("SqlServer")>
+<Collection("c5")>
 Public Class ProcesosTests
     Private ReadOnly db As SqlServerFixture
 
@@ -100,18 +100,18 @@ Public Class ProcesosTests
     <Fact>
     Public Sub GeneracionDeGarantiasGrabaLaGarantiaDeLaVenta()
         Cargar(Producto(56, 0))
-        Cargar("INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODSUCURSAL, CODCLIENTE, CODCOMPROBANTE, CODMONEDA, NUMVENTA, FECHAVENTA, ESTADO) VALUES (56, 1, 1, 56, 56, 1, '0010010000056', '01/02/2024', 0)",
-               "INSERT INTO VENTASDETALLE (CODVENTA, LINEANUMERO, CODPRODUCTO, CANTIDADVENTA, PRECIOVENTABRUTO, IVA) VALUES (56, 1, 56, 1, 1100, 10)")
+        Cargar("INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODSUCURSAL, CODCLIENTE, CODCOMPROBANTE, CODMONEDA, NUMVENTA, FECHAVENTA, ESTADO) VALUES (900056, 1, 1, 56, 56, 1, '0010010000056', '01/02/2024', 0)",
+               "INSERT INTO VENTASDETALLE (CODVENTA, LINEANUMERO, CODPRODUCTO, CANTIDADVENTA, PRECIOVENTABRUTO, IVA) VALUES (900056, 1, 56, 1, 1100, 10)")
         Using New Cultura("es-PY")
             Sesion.Abrir()
             Sesion.Pulsar("GeneraciónDeGarantíasToolStripMenuItem",
                 Sub(f)
                     Dim g = CType(f, GeneracionGarantia)
-                    g.cmdUltimo.PerformClick()
+                    g.cmdUltimo.PerformClick() ' the last sale, the newest
                     CType(g.dgDetalle.DataSource, DataTable).Rows(0)("SERIE") = "SN-56"
                     g.cmdGrabar.PerformClick()
                 End Sub)
-            Assert.Equal("SN-56 01/02/2025", CStr(Sql(db, "SELECT SERIE + ' ' + CONVERT(VARCHAR(10), FECFINGARANTIA, 103) FROM VENTASGARANTIA WHERE CODVENTA = 56")))
+            Assert.Equal("SN-56 01/02/2025", CStr(Sql(db, "SELECT SERIE + ' ' + CONVERT(VARCHAR(10), FECFINGARANTIA, 103) FROM VENTASGARANTIA WHERE CODVENTA = 900056")))
         End Using
     End Sub
 
@@ -164,6 +164,18 @@ Public Class ProcesosTests
             Sesion.Pulsar("DescargaVehículosToolStripMenuItem", Sub(f) descarga = CType(CType(f, DescargaVehiculos).dgDetalle.DataSource, DataTable))
         End Using
         Assert.Equal(3D, CDec(descarga.Rows.Find("B60")("ADESCARGAR")))
+    End Sub
+
+    <Fact>
+    Public Sub VerificacionAjustaElStockALosMovimientos()
+        Cargar(Producto(59, 9))
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim v = CType(Sesion.Pulsar("VerificaciónProductosToolStripMenuItem"), Verificacion)
+            Validar(v.TextBox2, "1")
+            Respondiendo(Sub() v.cmdVerificar.PerformClick())
+            Assert.Equal(0D, CDec(Sql(db, "SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 59")))
+        End Using
     End Sub
 
 End Class
