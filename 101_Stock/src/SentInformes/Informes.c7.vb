@@ -7,30 +7,31 @@ Namespace SentInformes
 Partial Public Class Informes
 
     ''' <summary>
-    ''' The purchases of the ranges by supplier and laboratory, a row for each product bought. The
-    ''' condition uses C (COMPRAS), PR (PROVEEDOR), M (MONEDA), S (SUCURSAL), TC (TIPOCOMPROBANTE)
-    ''' and L (LABORATORIO); the amounts go in the currency of codMoneda.
+    ''' The purchases of the ranges by supplier and laboratory, a row for each product bought, its
+    ''' amount at the purchase's rate. The condition uses C (COMPRAS), PR (PROVEEDOR), M (MONEDA),
+    ''' S (SUCURSAL), TC (TIPOCOMPROBANTE) and L (LABORATORIO).
     ''' </summary>
     Public Function infResumenComprasProvLab(ByVal desdeSucursal As String, ByVal hastaSucursal As String, ByVal sucursalDesde As String, ByVal sucursalHasta As String,
-                                             ByVal desdeProveedor As String, ByVal hastaProveedor As String, ByVal proveedorDesde As String, ByVal proveedorHasta As String,
-                                             ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal comprobanteDesde As String, ByVal comprobanteHasta As String,
-                                             ByVal codMoneda As Object, ByVal numMoneda As String, ByVal moneda As String, ByVal simbolo As String, ByVal decimales As Object,
-                                             ByVal condicion As String, ByVal monedaDesde As String, ByVal monedaHasta As String, ByVal modalidad As Object,
-                                             ByVal desdeLaboratorio As String, ByVal hastaLaboratorio As String, ByVal laboratorioDesde As String, ByVal laboratorioHasta As String) As DataSet
+                                             ByVal desdeProveedor As String, ByVal hastaProveedor As String, ByVal proveedorDesde As String,
+                                             ByVal proveedorHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal comprobanteDesde As String,
+                                             ByVal comprobanteHasta As String, ByVal codMoneda As Object, ByVal numMoneda As String, ByVal moneda As String,
+                                             ByVal simbolo As String, ByVal decimales As Object, ByVal condicion As String, ByVal monedaDesde As String,
+                                             ByVal monedaHasta As String, ByVal modalidad As Object, ByVal desdeLaboratorio As String, ByVal hastaLaboratorio As String,
+                                             ByVal laboratorioDesde As String, ByVal laboratorioHasta As String) As DataSet
         Return Listado("ResumenComprasProvLab",
             "SELECT RTRIM(PR.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(PR.NOMBRE, '')) AS PROVEEDOR, RTRIM(ISNULL(L.DESLABORATORIO, '')) AS LABORATORIO, " &
             "RTRIM(S.DESSUCURSAL) AS SUCURSAL, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS FECHA, RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS COMPROBANTE, RTRIM(C.NUMCOMPRA) AS NUMCOMPRA, " &
             "RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, ISNULL(D.CANTIDADCOMPRA, 0) AS CANTIDAD, " &
-            "ROUND(ISNULL(D.CANTIDADCOMPRA, 0) * ISNULL(D.COSTOUNITARIO, 0) * ISNULL(C.COTIZACION1, 1) / ISNULL(NULLIF(MC.FACTORVENTA, 0), 1), 2) AS IMPORTE, " &
+            "ROUND(ISNULL(D.CANTIDADCOMPRA, 0) * ISNULL(D.COSTOUNITARIO, 0) * ISNULL(C.COTIZACION1, 1), 0) AS IMPORTE, " &
             "@P0 AS SUCURSALDESDE, @P1 AS SUCURSALHASTA, @P2 AS PROVEEDORDESDE, @P3 AS PROVEEDORHASTA, @P4 AS FECHADESDE, @P5 AS FECHAHASTA, " &
             "@P6 AS LABORATORIODESDE, @P7 AS LABORATORIOHASTA, @P8 AS MONEDA, @EMPRESADES AS EMPRESA " &
             "FROM COMPRAS C INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
             "INNER JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = C.CODPROVEEDOR INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
             "LEFT JOIN MONEDA M ON M.CODMONEDA = C.CODMONEDA LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = C.CODCOMPROBANTE " &
-            "LEFT JOIN LABORATORIO L ON L.CODLABORATORIO = P.CODLABORATORIO LEFT JOIN MONEDA MC ON MC.CODMONEDA = @P9 " &
+            "LEFT JOIN LABORATORIO L ON L.CODLABORATORIO = P.CODLABORATORIO " &
             "WHERE C.CODEMPRESA = @EMPRESA AND ISNULL(C.ESTADO, 0) = 0 ",
             condicion, "PR.NUMPROVEEDOR, C.FECHACOMPRA", sucursalDesde, sucursalHasta, proveedorDesde, proveedorHasta, fechaDesde, fechaHasta,
-            laboratorioDesde, laboratorioHasta, moneda, If(codMoneda, 0))
+            laboratorioDesde, laboratorioHasta, moneda)
     End Function
 
     ''' <summary>
@@ -96,10 +97,10 @@ Partial Public Class Informes
     ''' </summary>
     Public Function infResumenVentasIVADiario(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal clienteDesde As String, ByVal clienteHasta As String,
                                               ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal comprobanteDesde As String, ByVal comprobanteHasta As String,
-                                              ByVal codMoneda As Object, ByVal numMoneda As String, ByVal moneda As String, ByVal simbolo As String, ByVal decimales As Object,
-                                              ByVal condicion As String, ByVal monedaDesde As String, ByVal monedaHasta As String, ByVal orden As Object, ByVal orden1 As Object,
-                                              ByVal vendedorDesde As String, ByVal vendedorHasta As String, ByVal cuentaDesde As String, ByVal cuentaHasta As String,
-                                              ByVal agrupar As Object) As DataSet
+                                              ByVal codMoneda As Object, ByVal numMoneda As String, ByVal moneda As String, ByVal simbolo As String,
+                                              ByVal decimales As Object, ByVal condicion As String, ByVal monedaDesde As String, ByVal monedaHasta As String,
+                                              ByVal orden As Object, ByVal orden1 As Object, ByVal vendedorDesde As String, ByVal vendedorHasta As String,
+                                              ByVal cuentaDesde As String, ByVal cuentaHasta As String, ByVal agrupar As Object) As DataSet
         Return ResumenVentasIVA("VentasIVADiario", "CONVERT(VARCHAR(10), V.FECHAVENTA, 103)", sucursalDesde, sucursalHasta, clienteDesde, clienteHasta, fechaDesde, fechaHasta, moneda, condicion)
     End Function
 
@@ -108,10 +109,10 @@ Partial Public Class Informes
     ''' </summary>
     Public Function infResumenVentasIVAMensual(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal clienteDesde As String, ByVal clienteHasta As String,
                                                ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal comprobanteDesde As String, ByVal comprobanteHasta As String,
-                                               ByVal codMoneda As Object, ByVal numMoneda As String, ByVal moneda As String, ByVal simbolo As String, ByVal decimales As Object,
-                                               ByVal condicion As String, ByVal monedaDesde As String, ByVal monedaHasta As String, ByVal orden As Object, ByVal orden1 As Object,
-                                               ByVal vendedorDesde As String, ByVal vendedorHasta As String, ByVal cuentaDesde As String, ByVal cuentaHasta As String,
-                                               ByVal agrupar As Object) As DataSet
+                                               ByVal codMoneda As Object, ByVal numMoneda As String, ByVal moneda As String, ByVal simbolo As String,
+                                               ByVal decimales As Object, ByVal condicion As String, ByVal monedaDesde As String, ByVal monedaHasta As String,
+                                               ByVal orden As Object, ByVal orden1 As Object, ByVal vendedorDesde As String, ByVal vendedorHasta As String,
+                                               ByVal cuentaDesde As String, ByVal cuentaHasta As String, ByVal agrupar As Object) As DataSet
         Return ResumenVentasIVA("VentasIVAMensual", "RIGHT(CONVERT(VARCHAR(10), V.FECHAVENTA, 103), 7)", sucursalDesde, sucursalHasta, clienteDesde, clienteHasta, fechaDesde, fechaHasta, moneda, condicion)
     End Function
 
@@ -190,5 +191,175 @@ Partial Public Class Informes
             condicion, "A.FECHA", fechaDesde, fechaHasta)
     End Function
 
+
+    ''' <summary>
+    ''' The purchases in force of the ranges by their form of payment, MODALIDADPAGO 0 cash and any
+    ''' other credit. The condition uses C (COMPRAS), S (SUCURSAL) and PR (PROVEEDOR).
+    ''' </summary>
+    Public Function InfComprasFormaPago(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal proveedorDesde As String, ByVal proveedorHasta As String,
+                                        ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicion As String) As DataSet
+        Return Listado("ComprasFormaPago",
+            "SELECT RTRIM(S.DESSUCURSAL) AS SUCURSAL, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS FECHA, RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS COMPROBANTE, RTRIM(C.NUMCOMPRA) AS NUMCOMPRA, RTRIM(PR.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(PR.NOMBRE, '')) AS PROVEEDOR, CASE WHEN ISNULL(C.MODALIDADPAGO, 0) = 0 THEN 'CONTADO' ELSE 'CREDITO' END AS FORMAPAGO, ISNULL(C.TOTALCOMPRA, 0) AS TOTAL, @P0 AS SUCURSALDESDE, @P1 AS SUCURSALHASTA, @P2 AS PROVEEDORDESDE, @P3 AS PROVEEDORHASTA, @P4 AS FECHADESDE, @P5 AS FECHAHASTA, @EMPRESADES AS EMPRESA " &
+            "FROM COMPRAS C INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL INNER JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = C.CODPROVEEDOR LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = C.CODCOMPROBANTE LEFT JOIN MONEDA M ON M.CODMONEDA = C.CODMONEDA " &
+            "WHERE C.CODEMPRESA = @EMPRESA AND ISNULL(C.ESTADO, 0) = 0 ",
+            condicion, "FORMAPAGO, C.FECHACOMPRA, C.NUMCOMPRA", sucursalDesde, sucursalHasta, proveedorDesde, proveedorHasta, fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' The purchases in force that carry a kind of expense (TIPOGASTODET), in their currency and at
+    ''' their rate. The condition uses C (COMPRAS), S (SUCURSAL) and PR (PROVEEDOR).
+    ''' </summary>
+    Public Function InfComprasGastosImportacion(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal proveedorDesde As String,
+                                                ByVal proveedorHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicion As String) As DataSet
+        Return Listado("ComprasGastosImportacion",
+            "SELECT RTRIM(S.DESSUCURSAL) AS SUCURSAL, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS FECHA, RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS COMPROBANTE, RTRIM(C.NUMCOMPRA) AS NUMCOMPRA, RTRIM(PR.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(PR.NOMBRE, '')) AS PROVEEDOR, RTRIM(ISNULL(TG.DESTIPOGASTODET, '')) AS GASTO, RTRIM(ISNULL(M.DESMONEDA, '')) AS MONEDA, ISNULL(C.TOTALCOMPRA, 0) AS TOTAL, ROUND(ISNULL(C.TOTALCOMPRA, 0) * ISNULL(C.COTIZACION1, 1), 0) AS TOTALLOCAL, @P0 AS SUCURSALDESDE, @P1 AS SUCURSALHASTA, @P2 AS PROVEEDORDESDE, @P3 AS PROVEEDORHASTA, @P4 AS FECHADESDE, @P5 AS FECHAHASTA, @EMPRESADES AS EMPRESA " &
+            "FROM COMPRAS C INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL INNER JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = C.CODPROVEEDOR LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = C.CODCOMPROBANTE LEFT JOIN MONEDA M ON M.CODMONEDA = C.CODMONEDA INNER JOIN TIPOGASTODET TG ON TG.CODTIPOGASTODET = C.CODTIPOGASTODET " &
+            "WHERE C.CODEMPRESA = @EMPRESA AND ISNULL(C.ESTADO, 0) = 0 ",
+            condicion, "TG.DESTIPOGASTODET, C.FECHACOMPRA", sucursalDesde, sucursalHasta, proveedorDesde, proveedorHasta, fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' The lines of the purchases in force with the unit cost in the purchase's currency, at its
+    ''' rate (COTIZACION1) and the product's last cost. The condition uses C (COMPRAS), S
+    ''' (SUCURSAL), PR (PROVEEDOR) and P (PRODUCTOS).
+    ''' </summary>
+    Public Function InfCostoComprasImportacion(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal proveedorDesde As String,
+                                               ByVal proveedorHasta As String, ByVal productoDesde As String, ByVal productoHasta As String, ByVal fechaDesde As String,
+                                               ByVal fechaHasta As String, ByVal condicion As String) As DataSet
+        Return Listado("CostoComprasImportacion",
+            "SELECT RTRIM(S.DESSUCURSAL) AS SUCURSAL, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS FECHA, RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS COMPROBANTE, RTRIM(C.NUMCOMPRA) AS NUMCOMPRA, RTRIM(PR.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(PR.NOMBRE, '')) AS PROVEEDOR, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, RTRIM(ISNULL(M.DESMONEDA, '')) AS MONEDA, ISNULL(D.CANTIDADCOMPRA, 0) AS CANTIDAD, ISNULL(D.COSTOUNITARIO, 0) AS COSTO, ISNULL(C.COTIZACION1, 1) AS COTIZACION, ROUND(ISNULL(D.COSTOUNITARIO, 0) * ISNULL(C.COTIZACION1, 1), 0) AS COSTOLOCAL, ISNULL(P.ULTIMOCOSTO, 0) AS ULTIMOCOSTO, @P0 AS SUCURSALDESDE, @P1 AS SUCURSALHASTA, @P2 AS PROVEEDORDESDE, @P3 AS PROVEEDORHASTA, @P4 AS PRODUCTODESDE, @P5 AS PRODUCTOHASTA, @P6 AS FECHADESDE, @P7 AS FECHAHASTA, @EMPRESADES AS EMPRESA " &
+            "FROM COMPRAS C INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL INNER JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = C.CODPROVEEDOR LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = C.CODCOMPROBANTE LEFT JOIN MONEDA M ON M.CODMONEDA = C.CODMONEDA INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "WHERE C.CODEMPRESA = @EMPRESA AND ISNULL(C.ESTADO, 0) = 0 ",
+            condicion, "C.FECHACOMPRA, C.NUMCOMPRA, P.CODIGOBARRA", sucursalDesde, sucursalHasta, proveedorDesde, proveedorHasta, productoDesde, productoHasta, fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' The lines of the purchases in force, quantities only. The condition uses C (COMPRAS), S
+    ''' (SUCURSAL), PR (PROVEEDOR) and P (PRODUCTOS).
+    ''' </summary>
+    Public Function InfComprasSinCosto(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal proveedorDesde As String, ByVal proveedorHasta As String,
+                                       ByVal productoDesde As String, ByVal productoHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                       ByVal condicion As String) As DataSet
+        Return Listado("ComprasSinCosto",
+            "SELECT RTRIM(S.DESSUCURSAL) AS SUCURSAL, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS FECHA, RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS COMPROBANTE, RTRIM(C.NUMCOMPRA) AS NUMCOMPRA, RTRIM(PR.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(PR.NOMBRE, '')) AS PROVEEDOR, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, ISNULL(D.CANTIDADCOMPRA, 0) AS CANTIDAD, @P0 AS SUCURSALDESDE, @P1 AS SUCURSALHASTA, @P2 AS PROVEEDORDESDE, @P3 AS PROVEEDORHASTA, @P4 AS PRODUCTODESDE, @P5 AS PRODUCTOHASTA, @P6 AS FECHADESDE, @P7 AS FECHAHASTA, @EMPRESADES AS EMPRESA " &
+            "FROM COMPRAS C INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL INNER JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = C.CODPROVEEDOR LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = C.CODCOMPROBANTE LEFT JOIN MONEDA M ON M.CODMONEDA = C.CODMONEDA INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "WHERE C.CODEMPRESA = @EMPRESA AND ISNULL(C.ESTADO, 0) = 0 ",
+            condicion, "C.FECHACOMPRA, C.NUMCOMPRA, P.CODIGOBARRA", sucursalDesde, sucursalHasta, proveedorDesde, proveedorHasta, productoDesde, productoHasta, fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' The quotes in force (ESTADO 1) with the total of their lines. The condition uses PV
+    ''' (PRESUPUESTOVENTAS), S (SUCURSAL), VE (VENDEDOR) and CL (CLIENTES).
+    ''' </summary>
+    Public Function InfControlCargaPresupuesto(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal vendedorDesde As String, ByVal vendedorHasta As String,
+                                               ByVal clienteDesde As String, ByVal clienteHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                               ByVal condicion As String) As DataSet
+        Return Listado("ControlCargaPresupuesto",
+            "SELECT RTRIM(S.DESSUCURSAL) AS SUCURSAL, CONVERT(VARCHAR(10), PV.FECHAPRESUPUESTO, 103) AS FECHA, RTRIM(PV.NUMPRESUPUESTO) AS NUMPRESUPUESTO, LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, RTRIM(ISNULL(VE.DESVENDEDOR, '')) AS VENDEDOR, (SELECT ROUND(SUM(ISNULL(D.CANTIDAD, 0) * ISNULL(D.PRECIOVENTANETO, 0)), 2) FROM PRESUPUESTOVENTASDETALLE D WHERE D.CODPRESUPUESTO = PV.CODPRESUPUESTO) AS TOTAL, @P0 AS SUCURSALDESDE, @P1 AS SUCURSALHASTA, @P2 AS VENDEDORDESDE, @P3 AS VENDEDORHASTA, @P4 AS CLIENTEDESDE, @P5 AS CLIENTEHASTA, @P6 AS FECHADESDE, @P7 AS FECHAHASTA, @EMPRESADES AS EMPRESA " &
+            "FROM PRESUPUESTOVENTAS PV INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PV.CODSUCURSAL LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = PV.CODCLIENTE LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = PV.CODVENDEDOR " &
+            "WHERE PV.CODEMPRESA = @EMPRESA AND ISNULL(PV.ESTADO, 0) = 1 ",
+            condicion, "PV.FECHAPRESUPUESTO, PV.NUMPRESUPUESTO", sucursalDesde, sucursalHasta, vendedorDesde, vendedorHasta, clienteDesde, clienteHasta, fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' The cancelled quotes (ESTADO 0, as AnularPresupuesto leaves them) with the total of their
+    ''' lines. The condition uses PV (PRESUPUESTOVENTAS), S (SUCURSAL), VE (VENDEDOR) and CL
+    ''' (CLIENTES).
+    ''' </summary>
+    Public Function InfPresupuestosAnulados(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal vendedorDesde As String, ByVal vendedorHasta As String,
+                                            ByVal clienteDesde As String, ByVal clienteHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                            ByVal condicion As String) As DataSet
+        Return Listado("PresupuestosAnulados",
+            "SELECT RTRIM(S.DESSUCURSAL) AS SUCURSAL, CONVERT(VARCHAR(10), PV.FECHAPRESUPUESTO, 103) AS FECHA, RTRIM(PV.NUMPRESUPUESTO) AS NUMPRESUPUESTO, LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, RTRIM(ISNULL(VE.DESVENDEDOR, '')) AS VENDEDOR, (SELECT ROUND(SUM(ISNULL(D.CANTIDAD, 0) * ISNULL(D.PRECIOVENTANETO, 0)), 2) FROM PRESUPUESTOVENTASDETALLE D WHERE D.CODPRESUPUESTO = PV.CODPRESUPUESTO) AS TOTAL, @P0 AS SUCURSALDESDE, @P1 AS SUCURSALHASTA, @P2 AS VENDEDORDESDE, @P3 AS VENDEDORHASTA, @P4 AS CLIENTEDESDE, @P5 AS CLIENTEHASTA, @P6 AS FECHADESDE, @P7 AS FECHAHASTA, @EMPRESADES AS EMPRESA " &
+            "FROM PRESUPUESTOVENTAS PV INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PV.CODSUCURSAL LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = PV.CODCLIENTE LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = PV.CODVENDEDOR " &
+            "WHERE PV.CODEMPRESA = @EMPRESA AND ISNULL(PV.ESTADO, 0) = 0 ",
+            condicion, "PV.FECHAPRESUPUESTO, PV.NUMPRESUPUESTO", sucursalDesde, sucursalHasta, vendedorDesde, vendedorHasta, clienteDesde, clienteHasta, fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' The sales in force with their amounts, in the order given (ControlCargaVentaOrdenada). The
+    ''' condition uses V (VENTAS), S (SUCURSAL), VE
+    ''' (VENDEDOR) and CL (CLIENTES).
+    ''' </summary>
+    Public Function InfControlCargaVenta(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal vendedorDesde As String, ByVal vendedorHasta As String,
+                                         ByVal clienteDesde As String, ByVal clienteHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                         ByVal condicion As String, Optional ByVal orden As String = "V.FECHAVENTA, V.NUMVENTA") As DataSet
+        Return Listado("ControlCargaVenta",
+            "SELECT RTRIM(S.DESSUCURSAL) AS SUCURSAL, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHA, RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS COMPROBANTE, RTRIM(V.NUMVENTA) AS NUMVENTA, RTRIM(ISNULL(CL.RUC, '')) AS RUC, LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, RTRIM(ISNULL(VE.DESVENDEDOR, '')) AS VENDEDOR, CASE WHEN ISNULL(V.MODALIDADPAGO, 0) = 0 THEN 'CONTADO' ELSE 'CREDITO' END AS CONDICION, ISNULL(V.TOTALEXENTA, 0) AS EXENTA, ISNULL(V.TOTALGRAVADA, 0) AS GRAVADA, ISNULL(V.TOTALIVA, 0) AS IVA, ISNULL(V.TOTALVENTA, 0) AS TOTAL, @P0 AS SUCURSALDESDE, @P1 AS SUCURSALHASTA, @P2 AS VENDEDORDESDE, @P3 AS VENDEDORHASTA, @P4 AS CLIENTEDESDE, @P5 AS CLIENTEHASTA, @P6 AS FECHADESDE, @P7 AS FECHAHASTA, @EMPRESADES AS EMPRESA " &
+            "FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = V.CODVENDEDOR " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) = 0 ",
+            condicion, orden, sucursalDesde, sucursalHasta, vendedorDesde, vendedorHasta, clienteDesde, clienteHasta, fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' The lines of the sales in force whose price differs from the product's price in the sale's
+    ''' list and branch (PRECIO). The condition uses V (VENTAS), S (SUCURSAL), VE (VENDEDOR) and P
+    ''' (PRODUCTOS).
+    ''' </summary>
+    Public Function InfVentaDiferenciaPrecio(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal vendedorDesde As String, ByVal vendedorHasta As String,
+                                             ByVal productoDesde As String, ByVal productoHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                             ByVal condicion As String) As DataSet
+        Return Listado("VentaDiferenciaPrecio",
+            "SELECT RTRIM(S.DESSUCURSAL) AS SUCURSAL, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHA, RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS COMPROBANTE, RTRIM(V.NUMVENTA) AS NUMVENTA, RTRIM(ISNULL(CL.RUC, '')) AS RUC, LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, RTRIM(ISNULL(VE.DESVENDEDOR, '')) AS VENDEDOR, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, ISNULL(D.CANTIDADVENTA, 0) AS CANTIDAD, ISNULL(D.PRECIOVENTABRUTO, 0) AS PRECIOVENTA, ISNULL(PL.PRECIOVENTA, 0) AS PRECIOLISTA, ISNULL(D.PRECIOVENTABRUTO, 0) - ISNULL(PL.PRECIOVENTA, 0) AS DIFERENCIA, @P0 AS SUCURSALDESDE, @P1 AS SUCURSALHASTA, @P2 AS VENDEDORDESDE, @P3 AS VENDEDORHASTA, @P4 AS PRODUCTODESDE, @P5 AS PRODUCTOHASTA, @P6 AS FECHADESDE, @P7 AS FECHAHASTA, @EMPRESADES AS EMPRESA " &
+            "FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = V.CODVENDEDOR INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO INNER JOIN PRECIO PL ON PL.CODPRODUCTO = D.CODPRODUCTO AND PL.CODLISTA = V.CODLISTA AND PL.CODSUCURSAL = V.CODSUCURSAL " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) = 0 AND ISNULL(D.PRECIOVENTABRUTO, 0) <> ISNULL(PL.PRECIOVENTA, 0) ",
+            condicion, "V.FECHAVENTA, V.NUMVENTA", sucursalDesde, sucursalHasta, vendedorDesde, vendedorHasta, productoDesde, productoHasta, fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Each invoice in force with the net amount of its lines, their cost (COSTOULTIMO of each
+    ''' line) and the difference, its net profit. The condition uses V (VENTAS), S (SUCURSAL) and CL
+    ''' (CLIENTES).
+    ''' </summary>
+    Public Function InfFacturasEmitidasUtilidad(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal clienteDesde As String, ByVal clienteHasta As String,
+                                                ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicion As String) As DataSet
+        Return Listado("FacturasEmitidas",
+            "SELECT RTRIM(S.DESSUCURSAL) AS SUCURSAL, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHA, RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS COMPROBANTE, RTRIM(V.NUMVENTA) AS NUMVENTA, LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, ROUND(SUM(ISNULL(D.CANTIDADVENTA, 0) * ISNULL(D.PRECIOVENTANETO, 0)), 0) AS VENTA, ROUND(SUM(ISNULL(D.CANTIDADVENTA, 0) * ISNULL(D.COSTOULTIMO, 0)), 0) AS COSTO, ROUND(SUM(ISNULL(D.CANTIDADVENTA, 0) * (ISNULL(D.PRECIOVENTANETO, 0) - ISNULL(D.COSTOULTIMO, 0))), 0) AS UTILIDAD, @P0 AS SUCURSALDESDE, @P1 AS SUCURSALHASTA, @P2 AS CLIENTEDESDE, @P3 AS CLIENTEHASTA, @P4 AS FECHADESDE, @P5 AS FECHAHASTA, @EMPRESADES AS EMPRESA " &
+            "FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = V.CODVENDEDOR INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) = 0 " & condicion & " GROUP BY S.DESSUCURSAL, V.FECHAVENTA, TC.DESCOMPROBANTE, V.NUMVENTA, CL.APELLIDO, CL.NOMBRE",
+            "", "V.FECHAVENTA, V.NUMVENTA", sucursalDesde, sucursalHasta, clienteDesde, clienteHasta, fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Each invoice in force with its VAT and total. The condition uses V (VENTAS), S (SUCURSAL)
+    ''' and CL (CLIENTES).
+    ''' </summary>
+    Public Function InfFacturasEmitidasSimple(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal clienteDesde As String, ByVal clienteHasta As String,
+                                              ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicion As String) As DataSet
+        Return Listado("FacturasEmitidasSimple",
+            "SELECT RTRIM(S.DESSUCURSAL) AS SUCURSAL, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHA, RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS COMPROBANTE, RTRIM(V.NUMVENTA) AS NUMVENTA, RTRIM(ISNULL(CL.RUC, '')) AS RUC, LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, ISNULL(V.TOTALIVA, 0) AS IVA, ISNULL(V.TOTALVENTA, 0) AS TOTAL, @P0 AS SUCURSALDESDE, @P1 AS SUCURSALHASTA, @P2 AS CLIENTEDESDE, @P3 AS CLIENTEHASTA, @P4 AS FECHADESDE, @P5 AS FECHAHASTA, @EMPRESADES AS EMPRESA " &
+            "FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = V.CODVENDEDOR " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) = 0 ",
+            condicion, "V.FECHAVENTA, V.NUMVENTA", sucursalDesde, sucursalHasta, clienteDesde, clienteHasta, fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' What each seller sold of each product in the sales in force, and the commission at the
+    ''' product's percentage (PRODUCTOS.PORCENCOMI). The condition uses V (VENTAS), S (SUCURSAL), VE
+    ''' (VENDEDOR) and P (PRODUCTOS).
+    ''' </summary>
+    Public Function InfComisionPorProducto(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal vendedorDesde As String, ByVal vendedorHasta As String,
+                                           ByVal productoDesde As String, ByVal productoHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                           ByVal condicion As String) As DataSet
+        Return Listado("ComisionPorProducto",
+            "SELECT RTRIM(VE.NUMVENDEDOR) AS NUMVENDEDOR, RTRIM(VE.DESVENDEDOR) AS VENDEDOR, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, SUM(ISNULL(D.CANTIDADVENTA, 0)) AS CANTIDAD, ROUND(SUM(ISNULL(D.CANTIDADVENTA, 0) * ISNULL(D.PRECIOVENTANETO, 0)), 0) AS IMPORTE, ISNULL(P.PORCENCOMI, 0) AS PORCENTAJE, ROUND(SUM(ISNULL(D.CANTIDADVENTA, 0) * ISNULL(D.PRECIOVENTANETO, 0)) * ISNULL(P.PORCENCOMI, 0) / 100, 0) AS COMISION, @P0 AS SUCURSALDESDE, @P1 AS SUCURSALHASTA, @P2 AS VENDEDORDESDE, @P3 AS VENDEDORHASTA, @P4 AS PRODUCTODESDE, @P5 AS PRODUCTOHASTA, @P6 AS FECHADESDE, @P7 AS FECHAHASTA, @EMPRESADES AS EMPRESA " &
+            "FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE INNER JOIN VENDEDOR VE ON VE.CODVENDEDOR = V.CODVENDEDOR INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) = 0 " & condicion & " GROUP BY VE.NUMVENDEDOR, VE.DESVENDEDOR, P.CODIGOBARRA, P.DESPRODUCTO, P.PORCENCOMI",
+            "", "VE.NUMVENDEDOR, P.CODIGOBARRA", sucursalDesde, sucursalHasta, vendedorDesde, vendedorHasta, productoDesde, productoHasta, fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' What each seller sold of each product under each price list (VENTAS.CODLISTA) in the sales
+    ''' in force. The condition uses V (VENTAS), S (SUCURSAL), VE (VENDEDOR) and TL (TIPOLISTA).
+    ''' </summary>
+    Public Function InfVentasPorVendedorLista(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal vendedorDesde As String, ByVal vendedorHasta As String,
+                                              ByVal listaDesde As String, ByVal listaHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                              ByVal condicion As String) As DataSet
+        Return Listado("VentasPorVendedorLista",
+            "SELECT RTRIM(VE.NUMVENDEDOR) AS NUMVENDEDOR, RTRIM(VE.DESVENDEDOR) AS VENDEDOR, RTRIM(ISNULL(TL.DESLISTA, '')) AS LISTA, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, SUM(ISNULL(D.CANTIDADVENTA, 0)) AS CANTIDAD, ROUND(SUM(ISNULL(D.CANTIDADVENTA, 0) * ISNULL(D.PRECIOVENTANETO, 0)), 0) AS IMPORTE, @P0 AS SUCURSALDESDE, @P1 AS SUCURSALHASTA, @P2 AS VENDEDORDESDE, @P3 AS VENDEDORHASTA, @P4 AS LISTADESDE, @P5 AS LISTAHASTA, @P6 AS FECHADESDE, @P7 AS FECHAHASTA, @EMPRESADES AS EMPRESA " &
+            "FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE INNER JOIN VENDEDOR VE ON VE.CODVENDEDOR = V.CODVENDEDOR INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO LEFT JOIN TIPOLISTA TL ON TL.CODLISTA = V.CODLISTA " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) = 0 " & condicion & " GROUP BY VE.NUMVENDEDOR, VE.DESVENDEDOR, TL.DESLISTA, P.CODIGOBARRA, P.DESPRODUCTO",
+            "", "VE.NUMVENDEDOR, TL.DESLISTA, P.CODIGOBARRA", sucursalDesde, sucursalHasta, vendedorDesde, vendedorHasta, listaDesde, listaHasta, fechaDesde, fechaHasta)
+    End Function
 End Class
 End Namespace

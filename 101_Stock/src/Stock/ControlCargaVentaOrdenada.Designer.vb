@@ -31,6 +31,7 @@ Partial Class ControlCargaVentaOrdenada
     Friend WithEvents textbox15 As System.Windows.Forms.TextBox
     Friend WithEvents textbox16 As System.Windows.Forms.TextBox
     Friend WithEvents textbox10 As System.Windows.Forms.TextBox
+    Friend WithEvents cmdMostrar As System.Windows.Forms.Button
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.ComboBox3 = New vbWindowsUI.FlatComboBox()
@@ -61,6 +62,7 @@ Partial Class ControlCargaVentaOrdenada
         Me.textbox15 = New System.Windows.Forms.TextBox()
         Me.textbox16 = New System.Windows.Forms.TextBox()
         Me.textbox10 = New System.Windows.Forms.TextBox()
+        Me.cmdMostrar = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'ComboBox3
@@ -273,6 +275,14 @@ Partial Class ControlCargaVentaOrdenada
         Me.textbox10.Size = New System.Drawing.Size(120, 22)
         Me.textbox10.TabIndex = 27
         '
+        'cmdMostrar
+        '
+        Me.cmdMostrar.Location = New System.Drawing.Point(532, 124)
+        Me.cmdMostrar.Name = "cmdMostrar"
+        Me.cmdMostrar.Size = New System.Drawing.Size(120, 22)
+        Me.cmdMostrar.TabIndex = 28
+        Me.cmdMostrar.Text = "&Mostrar"
+        '
         'controlcargaventaordenada
         '
         Me.ClientSize = New System.Drawing.Size(792, 206)
@@ -304,6 +314,7 @@ Partial Class ControlCargaVentaOrdenada
         Me.Controls.Add(Me.textbox15)
         Me.Controls.Add(Me.textbox16)
         Me.Controls.Add(Me.textbox10)
+        Me.Controls.Add(Me.cmdMostrar)
         Me.Name = "ControlCargaVentaOrdenada"
         Me.Text = "ControlCargaVentaOrdenada"
         Me.ResumeLayout(False)

@@ -198,11 +198,11 @@ Partial Public Class InfVentasAnuladasAuditoria
 
             ds1.Tables("Table").Rows(i - 1)("ARCHIVO") = ""
             ds1.Tables("Table").Rows(i - 1)("VALOR") = ""
-            ' The DataSource is the whole DataSet, so both member paths must be prefixed with the
-            ' table name "Table.".
-            ComboBox1.DataSource = ds1
-            ComboBox1.DisplayMember = "Table.ARCHIVO"
-            ComboBox1.ValueMember = "Table.VALOR"
+            ' The DataSource is the table itself, so the member paths are its column names (Mono's
+            ' combo does not follow a "Table." path into a DataSet).
+            ComboBox1.DataSource = ds1.Tables("Table")
+            ComboBox1.DisplayMember = "ARCHIVO"
+            ComboBox1.ValueMember = "VALOR"
             ' Selecting the last item makes the blank row the default, which ArmarCondicion reads
             ' as no table filter.
             ComboBox1.SelectedIndex = ComboBox1.Items.Count - 1

@@ -13,7 +13,7 @@ Partial Public Class MDIStock2
     ''' </summary>
     Private Sub ResumenPorFechaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResumenPorFechaToolStripMenuItem.Click
         Dim modulo As String
-        Dim menu As New RangoResumenCompraFecha
+        Dim menu As New RangoResumenCompraProvLab
         modulo = "Resumen de Compras"
         ' Both checks below read Principal.ModuloCodigo rather than a local value, so this
         ' assignment must come first. It is shared state: it keeps the last clicked module name
@@ -162,7 +162,7 @@ salida:
 
     Private Sub MovimientoToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MovimientoToolStripMenuItem5.Click
         Dim modulo As String
-        Dim menu As New MovimientoPresupuesto
+        Dim menu As New RangoMovimientoProductosPresupuestos
         modulo = "Movimiento de Productos en Presupuesto"
         ' Budget movement has its own module name, separate from the sales movement entries.
         Principal.ModuloCodigo = modulo
@@ -280,7 +280,7 @@ salida:
     End Sub
     Private Sub MovimientoToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MovimientoToolStripMenuItem6.Click
         Dim modulo As String
-        Dim menu As New MovimientoVenta
+        Dim menu As New MovimientoVentaProducto
         ' Three entries share this module name: this one and both sales-by-seller reports. Access
         ' to all three follows one setting.
         modulo = "Movimiento de Productos en Venta"
@@ -306,7 +306,7 @@ salida:
 
     Private Sub ResumenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResumenToolStripMenuItem.Click
         Dim modulo As String
-        Dim menu As New RangoResumenIVAVenta
+        Dim menu As New RangoResumenIVAVentaNvo
         ' Shared with the VAT summary entry. Both open different forms under the same access
         ' setting.
         modulo = "Resumen de Ventas"
@@ -376,7 +376,7 @@ salida:
 
     Private Sub VentasPorVendedorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorVendedorToolStripMenuItem.Click
         Dim modulo As String
-        Dim menu As New RangoVentasPorVendedorProducto
+        Dim menu As New RangoVentasXVendedor
         ' Uses the sales movement module name rather than one of its own. Access here matches the
         ' sales movement entry.
         modulo = "Movimiento de Productos en Venta"
@@ -425,7 +425,7 @@ salida:
 
     Private Sub FacturasAnuladasToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FacturasAnuladasToolStripMenuItem.Click
         Dim modulo As String
-        Dim menu As New RangoFacturasAnuladas
+        Dim menu As New InfVentasAnuladasAuditoria
         ' Cancelled invoices have their own module name, separate from issued invoices.
         modulo = "Facturas Anuladas"
         Principal.ModuloCodigo = modulo
@@ -468,7 +468,7 @@ salida:
 
     Private Sub LiquidaciónDeComisionesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LiquidaciónDeComisionesToolStripMenuItem.Click
         Dim modulo As String
-        Dim menu As New RangoLiquidacionComision
+        Dim menu As New RangoComisionVendedor
         ' Same module name as commissions by product.
         modulo = "Listado de Comisiones"
         Principal.ModuloCodigo = modulo

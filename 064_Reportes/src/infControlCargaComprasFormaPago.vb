@@ -1,0 +1,36 @@
+Namespace Reportes
+Public Class infControlCargaComprasFormaPago
+    Inherits CrystalDecisions.CrystalReports.Engine.ReportClass
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    Public Overrides Property ResourceName() As String
+        Get
+            Return "infControlCargaComprasFormaPago.rpt"
+        End Get
+        Set
+            'Do nothing
+        End Set
+    End Property
+
+    Public Overrides Property NewGenerator() As Boolean
+        Get
+            Return True
+        End Get
+        Set
+            'Do nothing
+        End Set
+    End Property
+
+    Public Overrides Property FullResourceName() As String
+        Get
+            Return "Reportes.infControlCargaComprasFormaPago.rpt"
+        End Get
+        Set
+            'Do nothing
+        End Set
+    End Property
+End Class
+End Namespace

@@ -1,0 +1,232 @@
+Namespace Stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class RangoFacturasEmitidas
+    Inherits MetroFramework.Forms.MetroForm
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then components.Dispose()
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.TextBox1 = New System.Windows.Forms.TextBox()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.TextBox2 = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.TextBox3 = New System.Windows.Forms.TextBox()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.TextBox4 = New System.Windows.Forms.TextBox()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.Fecha1 = New Fecha.Fecha()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.Fecha2 = New Fecha.Fecha()
+        Me.cmdMostrar = New System.Windows.Forms.Button()
+        Me.cmdLimpiar = New System.Windows.Forms.Button()
+        Me.SuspendLayout()
+        '
+        'Label5
+        '
+        Me.Label5.Location = New System.Drawing.Point(16, 20)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(130, 20)
+        Me.Label5.TabIndex = 0
+        Me.Label5.Text = "Desde Sucursal"
+        '
+        'TextBox1
+        '
+        Me.TextBox1.Location = New System.Drawing.Point(150, 20)
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(110, 20)
+        Me.TextBox1.TabIndex = 1
+        Me.TextBox1.MaxLength = 20
+        Me.TextBox1.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(270, 20)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(280, 20)
+        Me.Label1.TabIndex = 2
+        Me.Label1.Text = ""
+        '
+        'Label6
+        '
+        Me.Label6.Location = New System.Drawing.Point(16, 46)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(130, 20)
+        Me.Label6.TabIndex = 3
+        Me.Label6.Text = "Hasta Sucursal"
+        '
+        'TextBox2
+        '
+        Me.TextBox2.Location = New System.Drawing.Point(150, 46)
+        Me.TextBox2.Name = "TextBox2"
+        Me.TextBox2.Size = New System.Drawing.Size(110, 20)
+        Me.TextBox2.TabIndex = 4
+        Me.TextBox2.MaxLength = 20
+        Me.TextBox2.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(270, 46)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(280, 20)
+        Me.Label2.TabIndex = 5
+        Me.Label2.Text = ""
+        '
+        'Label7
+        '
+        Me.Label7.Location = New System.Drawing.Point(16, 72)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(130, 20)
+        Me.Label7.TabIndex = 6
+        Me.Label7.Text = "Desde Cliente"
+        '
+        'TextBox3
+        '
+        Me.TextBox3.Location = New System.Drawing.Point(150, 72)
+        Me.TextBox3.Name = "TextBox3"
+        Me.TextBox3.Size = New System.Drawing.Size(110, 20)
+        Me.TextBox3.TabIndex = 7
+        Me.TextBox3.MaxLength = 20
+        Me.TextBox3.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        '
+        'Label3
+        '
+        Me.Label3.Location = New System.Drawing.Point(270, 72)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(280, 20)
+        Me.Label3.TabIndex = 8
+        Me.Label3.Text = ""
+        '
+        'Label8
+        '
+        Me.Label8.Location = New System.Drawing.Point(16, 98)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(130, 20)
+        Me.Label8.TabIndex = 9
+        Me.Label8.Text = "Hasta Cliente"
+        '
+        'TextBox4
+        '
+        Me.TextBox4.Location = New System.Drawing.Point(150, 98)
+        Me.TextBox4.Name = "TextBox4"
+        Me.TextBox4.Size = New System.Drawing.Size(110, 20)
+        Me.TextBox4.TabIndex = 10
+        Me.TextBox4.MaxLength = 20
+        Me.TextBox4.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        '
+        'Label4
+        '
+        Me.Label4.Location = New System.Drawing.Point(270, 98)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(280, 20)
+        Me.Label4.TabIndex = 11
+        Me.Label4.Text = ""
+        '
+        'Label9
+        '
+        Me.Label9.Location = New System.Drawing.Point(16, 124)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(130, 20)
+        Me.Label9.TabIndex = 12
+        Me.Label9.Text = "Desde Fecha"
+        '
+        'Fecha1
+        '
+        Me.Fecha1.Location = New System.Drawing.Point(150, 124)
+        Me.Fecha1.Name = "Fecha1"
+        Me.Fecha1.Size = New System.Drawing.Size(110, 20)
+        Me.Fecha1.TabIndex = 13
+        Me.Fecha1.MaxLength = 10
+        '
+        'Label10
+        '
+        Me.Label10.Location = New System.Drawing.Point(16, 150)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(130, 20)
+        Me.Label10.TabIndex = 14
+        Me.Label10.Text = "Hasta Fecha"
+        '
+        'Fecha2
+        '
+        Me.Fecha2.Location = New System.Drawing.Point(150, 150)
+        Me.Fecha2.Name = "Fecha2"
+        Me.Fecha2.Size = New System.Drawing.Size(110, 20)
+        Me.Fecha2.TabIndex = 15
+        Me.Fecha2.MaxLength = 10
+        '
+        'cmdMostrar
+        '
+        Me.cmdMostrar.Location = New System.Drawing.Point(150, 186)
+        Me.cmdMostrar.Name = "cmdMostrar"
+        Me.cmdMostrar.Size = New System.Drawing.Size(100, 26)
+        Me.cmdMostrar.TabIndex = 16
+        Me.cmdMostrar.Text = "&Mostrar"
+        '
+        'cmdLimpiar
+        '
+        Me.cmdLimpiar.Location = New System.Drawing.Point(260, 186)
+        Me.cmdLimpiar.Name = "cmdLimpiar"
+        Me.cmdLimpiar.Size = New System.Drawing.Size(100, 26)
+        Me.cmdLimpiar.TabIndex = 17
+        Me.cmdLimpiar.Text = "&Limpiar"
+        '
+        'RangoFacturasEmitidas
+        '
+        Me.ClientSize = New System.Drawing.Size(580, 232)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.TextBox1)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.TextBox2)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.TextBox3)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.TextBox4)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label9)
+        Me.Controls.Add(Me.Fecha1)
+        Me.Controls.Add(Me.Label10)
+        Me.Controls.Add(Me.Fecha2)
+        Me.Controls.Add(Me.cmdMostrar)
+        Me.Controls.Add(Me.cmdLimpiar)
+        Me.KeyPreview = True
+        Me.Name = "RangoFacturasEmitidas"
+        Me.Text = "Facturas Emitidas con Utilidad Neta"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Fecha1 As Fecha.Fecha
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Fecha2 As Fecha.Fecha
+    Friend WithEvents cmdMostrar As System.Windows.Forms.Button
+    Friend WithEvents cmdLimpiar As System.Windows.Forms.Button
+End Class
+End Namespace

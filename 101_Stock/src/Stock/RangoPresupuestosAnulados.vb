@@ -1,0 +1,102 @@
+Namespace Stock
+''' <summary>
+''' Presupuestos Anulados (Informes > Presupuestos > Anulados): the cancelled quotes of the ranges
+''' of branches, sellers, customers and dates; Mostrar shows them.
+''' </summary>
+Partial Public Class RangoPresupuestosAnulados
+    Dim condicion As String
+
+    Private Sub RangoPresupuestosAnulados_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        AsignarEventos(Me)
+        AddHandler KeyPress, AddressOf Salir
+        Limpiar()
+    End Sub
+
+    Private Sub Salir(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+        If Asc(e.KeyChar) = 27 Then Close()
+    End Sub
+
+    ''' <summary>
+    ''' The boxes of the ranges, Desde and Hasta of each: the box, its description, the table with
+    ''' its description, key and number columns, and the column of the listing that it bounds.
+    ''' </summary>
+    Private Function Rangos() As Object()()
+        Return New Object()() {
+            New Object() {TextBox1, Label1, "SUCURSAL", "DESSUCURSAL", "CODSUCURSAL", "NUMSUCURSAL", "S.NUMSUCURSAL"},
+            New Object() {TextBox2, Label2, "SUCURSAL", "DESSUCURSAL", "CODSUCURSAL", "NUMSUCURSAL", "S.NUMSUCURSAL"},
+            New Object() {TextBox3, Label3, "VENDEDOR", "DESVENDEDOR", "CODVENDEDOR", "NUMVENDEDOR", "VE.NUMVENDEDOR"},
+            New Object() {TextBox4, Label4, "VENDEDOR", "DESVENDEDOR", "CODVENDEDOR", "NUMVENDEDOR", "VE.NUMVENDEDOR"},
+            New Object() {TextBox5, Label5, "CLIENTES", "APELLIDO", "CODCLIENTE", "NUMCLIENTE", "CL.NUMCLIENTE"},
+            New Object() {TextBox6, Label6, "CLIENTES", "APELLIDO", "CODCLIENTE", "NUMCLIENTE", "CL.NUMCLIENTE"}}
+    End Function
+
+    Private Sub Limpiar()
+        For Each rango As Object() In Rangos()
+            CType(rango(0), Control).Text = ""
+            CType(rango(1), Control).Text = ""
+        Next
+        Fecha1.FechaDate = New Date(Today.Year, Today.Month, 1)
+        Fecha2.FechaDate = Today
+        TextBox1.Focus()
+    End Sub
+
+    Private Sub cmdLimpiar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLimpiar.Click
+        Limpiar()
+    End Sub
+
+    ''' <summary>
+    ''' Enter goes to the next box; '*' opens the search of the box's table and brings back the
+    ''' number and its description.
+    ''' </summary>
+    Private Sub Rango_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TextBox1.KeyPress, TextBox2.KeyPress, TextBox3.KeyPress, TextBox4.KeyPress, TextBox5.KeyPress, TextBox6.KeyPress
+        If e.KeyChar = ChrW(13) Then SelectNextControl(CType(sender, Control), True, True, False, True)
+        If e.KeyChar = "*"c Then
+            Dim rango As Object() = Rangos().First(Function(r) r(0) Is sender)
+            Buscar_Tabla(CStr(rango(2)), CStr(rango(3)), CStr(rango(4)), CStr(rango(5)), "Buscar")
+            If Campo_clave_tablas <> "0" Then
+                CType(sender, Control).Text = Campo_numero_tablas
+                CType(rango(1), Control).Text = Campo_descripcion_tablas
+            End If
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub Rango_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated, TextBox2.Validated, TextBox3.Validated, TextBox4.Validated, TextBox5.Validated, TextBox6.Validated
+        Dim rango As Object() = Rangos().First(Function(r) r(0) Is sender)
+        Mensaje(funcion.descripcion_rango(CType(sender, Control), CType(rango(1), Control), CStr(rango(5)), CStr(rango(2)), CStr(rango(3)), EmpCodigo))
+    End Sub
+
+    ''' <summary>
+    ''' Each Desde may not pass its Hasta; the filled boxes and the dates become the condition of
+    ''' the listing.
+    ''' </summary>
+    Private Sub cmdMostrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMostrar.Click
+        Dim lista As Object()() = Rangos()
+        condicion = ""
+        For i As Integer = 0 To lista.Length - 1 Step 2
+            Dim desde As Control = CType(lista(i)(0), Control)
+            Dim hasta As Control = CType(lista(i + 1)(0), Control)
+            Dim mensajeRango As String = funcion.validacion_rango_informe(desde, hasta)
+            If mensajeRango <> "0" Then
+                Mensaje(mensajeRango)
+                desde.Focus()
+                Exit Sub
+            End If
+            condicion = funcion.armar_condiciones_informe(condicion, CStr(lista(i)(6)), desde, hasta, 25, 0)
+        Next
+        condicion = funcion.armar_condiciones_informe(condicion, "PV.FECHAPRESUPUESTO", Fecha1, Fecha2, 10, 1)
+        InfPresupuestosAnulados()
+    End Sub
+
+    Private Sub InfPresupuestosAnulados()
+        Ver = New VerInformes
+        reporte = New Reportes.infRangoPresupuestosAnulados
+        reporte.SetDataSource(informe.InfPresupuestosAnulados(Label1.Text, Label2.Text, Label3.Text, Label4.Text, Label5.Text, Label6.Text, Fecha1.FechaCadena, Fecha2.FechaCadena, condicion))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
+
+End Class
+End Namespace
