@@ -43,6 +43,11 @@ Public Module Sesion
         Return If(dialogo, Principal.MDI.MdiChildren.Except(antes).FirstOrDefault())
     End Function
 
+    ''' <summary>Runs accion (on a form that is shown, not modal) with the message boxes it shows closed.</summary>
+    Public Sub Cerrar(ByVal accion As Action)
+        Cerrando(accion, Nothing)
+    End Sub
+
     ''' <summary>
     ''' Runs accion while a timer closes each message box it shows; the first other modal form gets enDialogo
     ''' and is closed. Returns that form.

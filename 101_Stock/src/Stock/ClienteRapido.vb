@@ -107,7 +107,7 @@ Public Class ClienteRapido
             Dim codTipoCliente As Long = funcion.Validar_Tabla("CODTIPOCLIENTE", "TIPOCLIENTE", "NUMTIPOCLIENTE", "2", EmpCodigo)
             If sentClientes.InsertarMostrador(TextBox1.Text.Trim, TextBox2.Text.Trim, TextBox3.Text.Trim, UsuCodigo, EmpCodigo, "0", codZona, codCobrador, codVendedor, codTipoCliente,
                                              TextBox5.Text.Trim, TextBox4.Text.Trim, "", "", "", "", "", "", "0", Format(Today, "dd/MM/yyyy"), "0", "", 0, "0", 0, 0, 0, 0, 0,
-                                             "", "0", "0", "0", "0", "0", "0", "0", "", 0) > 0 Then
+                                             "0", "0", "0", "0", "0", "0", "0", "0", "", 0) > 0 Then
                 Mensaje("Registro guardado correctamente", win)
                 Me.DialogResult = System.Windows.Forms.DialogResult.OK
                 Me.Close()
