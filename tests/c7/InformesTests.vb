@@ -76,7 +76,8 @@ Public Class InformesTests
 
     ''' <summary>
     ''' The menu item opens its screen; Mostrar, with the screen's own ranges (this month), hands the
-    ''' report the rows that the text stands in.
+    ''' report the rows that esperado stands in, and not those of ausente (the quotes in force and the
+    ''' cancelled ones).
     ''' </summary>
     <Theory>
     <InlineData("ResumenPorFechaToolStripMenuItem", "PROVEEDOR C7")>
@@ -84,9 +85,9 @@ Public Class InformesTests
     <InlineData("GastosDeImportaciónToolStripMenuItem", "FLETE C7")>
     <InlineData("ControlDeCostosDeImportaciónToolStripMenuItem", "PRODUCTO C7")>
     <InlineData("ControlDeCargaToolStripMenuItem", "PRODUCTO C7")>
-    <InlineData("CargaToolStripMenuItem5", "P-701")>
+    <InlineData("CargaToolStripMenuItem5", "P-701", "P-702")>
     <InlineData("MovimientoToolStripMenuItem5", "P-701")>
-    <InlineData("AnuladosToolStripMenuItem", "P-702")>
+    <InlineData("AnuladosToolStripMenuItem", "P-702", "P-701")>
     <InlineData("CargaToolStripMenuItem6", "CLIENTE C7")>
     <InlineData("CargaConCriteriosDeOrdenaciónToolStripMenuItem", "CLIENTE C7")>
     <InlineData("CargaPorDiferenciaDePrecioDeVentaToolStripMenuItem", "PRODUCTO C7")>
@@ -100,21 +101,43 @@ Public Class InformesTests
     <InlineData("ComisionesPorProductosToolStripMenuItem", "1000")>
     <InlineData("LiquidaciónDeComisionesToolStripMenuItem", "VENDEDOR C7")>
     <InlineData("VentasPorVendedorListaDePrecioToolStripMenuItem", "LISTA C7")>
-    Public Sub ElInforme_MuestraLoCargado(ByVal item As String, ByVal esperado As String)
+    Public Sub ElInforme_MuestraLoCargado(ByVal item As String, ByVal esperado As String, Optional ByVal ausente As String = Nothing)
+        Dim informe = Mostrar(item, Nothing)
+        Assert.Contains(esperado, informe)
+        If ausente IsNot Nothing Then Assert.DoesNotContain(ausente, informe)
+    End Sub
+
+    ''' <summary>
+    ''' A range of the screen bounds the listing: from branch 2 on, the sale of branch 1 is left out.
+    ''' </summary>
+    <Fact>
+    Public Sub ElRango_DejaFueraLoQueNoAbarca()
+        Assert.DoesNotContain("CLIENTE C7", Mostrar("CargaToolStripMenuItem6", Sub(pantalla) pantalla.Controls.Find("TextBox1", True).Single().Text = "2"))
+    End Sub
+
+    ''' <summary>
+    ''' Opens the screen from its menu item, lets antes fill it, clicks Mostrar and returns what the
+    ''' report prints (CSV).
+    ''' </summary>
+    Private Shared Function Mostrar(ByVal item As String, ByVal antes As Action(Of Form)) As String
         Using New Cultura("es-PY")
             Sesion.Abrir()
             Dim pantalla As Form = Nothing
             Cerrando(Sub() pantalla = Sesion.Pulsar(item))
             Assert.True(pantalla IsNot Nothing, String.Join(" | ", Sesion.Mensajes))
+            antes?.Invoke(pantalla)
             Principal.reporte = Nothing
             Dim mensajes = Cerrando(AddressOf CType(pantalla.Controls.Find("cmdMostrar", True).First(), Button).PerformClick)
             Assert.True(Principal.reporte IsNot Nothing, String.Join(" | ", mensajes))
-            Using lector As New StreamReader(CType(Principal.reporte, CrystalDecisions.CrystalReports.Engine.ReportDocument).ExportToStream(ExportFormatType.CharacterSeparatedValues))
-                Assert.Contains(esperado, lector.ReadToEnd())
-            End Using
-            Principal.Ver?.Close()
-            pantalla.Close()
+            Try
+                Using lector As New StreamReader(CType(Principal.reporte, CrystalDecisions.CrystalReports.Engine.ReportDocument).ExportToStream(ExportFormatType.CharacterSeparatedValues))
+                    Return lector.ReadToEnd()
+                End Using
+            Finally
+                Principal.Ver?.Close()
+                pantalla.Close()
+            End Try
         End Using
-    End Sub
+    End Function
 
 End Class
