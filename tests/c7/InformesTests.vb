@@ -42,6 +42,8 @@ Public Class InformesTests
                 "INSERT INTO COMPRASDETALLE (CODCOMPRA, CODPRODUCTO, CANTIDADCOMPRA, COSTOUNITARIO, LINEANUMERO) VALUES (701, 701, 10, 600, 1); " &
                 "INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODSUCURSAL, CODCLIENTE, CODVENDEDOR, CODCOMPROBANTE, CODMONEDA, NUMVENTA, FECHAVENTA, MODALIDADPAGO, TOTALEXENTA, TOTALGRAVADA, TOTALIVA, TOTALVENTA, ESTADO, CODLISTA) " &
                 "VALUES (701, 1, 1, 701, 701, 701, 1, '001-001-0000701', @HOY, 0, 0, 9091, 909, 10000, 0, 701); " &
+                "INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODSUCURSAL, CODCLIENTE, CODVENDEDOR, CODCOMPROBANTE, CODMONEDA, NUMVENTA, FECHAVENTA, MODALIDADPAGO, TOTALEXENTA, TOTALGRAVADA, TOTALIVA, TOTALVENTA, ESTADO, CODLISTA) " &
+                "VALUES (703, 1, 1, 701, 701, 701, 1, '001-001-0000703', @HOY, 0, 3000, 0, 0, 3000, 0, 701); " &
                 "INSERT INTO VENTASDETALLE (CODVENTA, CODPRODUCTO, CANTIDADVENTA, PRECIOVENTABRUTO, PRECIOVENTANETO, COSTOULTIMO, LINEANUMERO) VALUES (701, 701, 8, 1250, 1250, 600, 1); " &
                 "INSERT INTO PRESUPUESTOVENTAS (CODPRESUPUESTO, CODEMPRESA, CODSUCURSAL, CODCLIENTE, CODVENDEDOR, NUMPRESUPUESTO, FECHAPRESUPUESTO, ESTADO, CODMONEDA) VALUES (701, 1, 1, 701, 701, 'P-701', @HOY, 1, 1); " &
                 "INSERT INTO PRESUPUESTOVENTAS (CODPRESUPUESTO, CODEMPRESA, CODSUCURSAL, CODCLIENTE, CODVENDEDOR, NUMPRESUPUESTO, FECHAPRESUPUESTO, ESTADO, CODMONEDA) VALUES (702, 1, 1, 701, 701, 'P-702', @HOY, 0, 1); " &
@@ -113,6 +115,19 @@ Public Class InformesTests
     <Fact>
     Public Sub ElRango_DejaFueraLoQueNoAbarca()
         Assert.DoesNotContain("CLIENTE C7", Mostrar("CargaToolStripMenuItem6", Sub(pantalla) pantalla.Controls.Find("TextBox1", True).Single().Text = "2"))
+    End Sub
+
+    ''' <summary>
+    ''' Carga con criterios de ordenación lists the sales in the order of the first criterion chosen: by
+    ''' date and number the first sale comes first, by total the smaller one.
+    ''' </summary>
+    <Fact>
+    Public Sub LaCargaOrdenada_SigueElCriterioElegido()
+        Const item As String = "CargaConCriteriosDeOrdenaciónToolStripMenuItem"
+        Dim porFecha = Mostrar(item, Nothing)
+        Assert.True(porFecha.IndexOf("0000701") < porFecha.IndexOf("0000703"), porFecha)
+        Dim porTotal = Mostrar(item, Sub(pantalla) CType(pantalla.Controls.Find("ComboBox1", True).Single(), ComboBox).SelectedItem = "Total")
+        Assert.True(porTotal.IndexOf("0000703") < porTotal.IndexOf("0000701"), porTotal)
     End Sub
 
     ''' <summary>

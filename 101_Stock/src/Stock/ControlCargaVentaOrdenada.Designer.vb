@@ -32,6 +32,8 @@ Partial Class ControlCargaVentaOrdenada
     Friend WithEvents textbox16 As System.Windows.Forms.TextBox
     Friend WithEvents textbox10 As System.Windows.Forms.TextBox
     Friend WithEvents cmdMostrar As System.Windows.Forms.Button
+    Friend WithEvents lblSucursal As System.Windows.Forms.Label
+    Friend WithEvents lblFecha As System.Windows.Forms.Label
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.ComboBox3 = New vbWindowsUI.FlatComboBox()
@@ -63,103 +65,105 @@ Partial Class ControlCargaVentaOrdenada
         Me.textbox16 = New System.Windows.Forms.TextBox()
         Me.textbox10 = New System.Windows.Forms.TextBox()
         Me.cmdMostrar = New System.Windows.Forms.Button()
+        Me.lblSucursal = New System.Windows.Forms.Label()
+        Me.lblFecha = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '
         'ComboBox3
         '
-        Me.ComboBox3.Location = New System.Drawing.Point(12, 12)
+        Me.ComboBox3.Location = New System.Drawing.Point(142, 68)
         Me.ComboBox3.Name = "ComboBox3"
         Me.ComboBox3.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox3.TabIndex = 0
         '
         'ComboBox2
         '
-        Me.ComboBox2.Location = New System.Drawing.Point(142, 12)
+        Me.ComboBox2.Location = New System.Drawing.Point(142, 40)
         Me.ComboBox2.Name = "ComboBox2"
         Me.ComboBox2.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox2.TabIndex = 1
         '
         'ComboBox1
         '
-        Me.ComboBox1.Location = New System.Drawing.Point(272, 12)
+        Me.ComboBox1.Location = New System.Drawing.Point(142, 12)
         Me.ComboBox1.Name = "ComboBox1"
         Me.ComboBox1.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox1.TabIndex = 2
         '
         'cmdLimpiar3
         '
-        Me.cmdLimpiar3.Location = New System.Drawing.Point(402, 12)
+        Me.cmdLimpiar3.Location = New System.Drawing.Point(272, 68)
         Me.cmdLimpiar3.Name = "cmdLimpiar3"
         Me.cmdLimpiar3.Size = New System.Drawing.Size(120, 22)
         Me.cmdLimpiar3.TabIndex = 3
-        Me.cmdLimpiar3.Text = "cmdLimpiar3"
+        Me.cmdLimpiar3.Text = "Limpiar"
         '
         'cmdLimpiar2
         '
-        Me.cmdLimpiar2.Location = New System.Drawing.Point(532, 12)
+        Me.cmdLimpiar2.Location = New System.Drawing.Point(272, 40)
         Me.cmdLimpiar2.Name = "cmdLimpiar2"
         Me.cmdLimpiar2.Size = New System.Drawing.Size(120, 22)
         Me.cmdLimpiar2.TabIndex = 4
-        Me.cmdLimpiar2.Text = "cmdLimpiar2"
+        Me.cmdLimpiar2.Text = "Limpiar"
         '
         'cmdLimpiar1
         '
-        Me.cmdLimpiar1.Location = New System.Drawing.Point(662, 12)
+        Me.cmdLimpiar1.Location = New System.Drawing.Point(272, 12)
         Me.cmdLimpiar1.Name = "cmdLimpiar1"
         Me.cmdLimpiar1.Size = New System.Drawing.Size(120, 22)
         Me.cmdLimpiar1.TabIndex = 5
-        Me.cmdLimpiar1.Text = "cmdLimpiar1"
+        Me.cmdLimpiar1.Text = "Limpiar"
         '
         'Label21
         '
-        Me.Label21.Location = New System.Drawing.Point(12, 40)
+        Me.Label21.Location = New System.Drawing.Point(12, 12)
         Me.Label21.Name = "Label21"
         Me.Label21.Size = New System.Drawing.Size(120, 22)
         Me.Label21.TabIndex = 6
-        Me.Label21.Text = "Label21"
+        Me.Label21.Text = "Primer orden"
         '
         'Label33
         '
-        Me.Label33.Location = New System.Drawing.Point(142, 40)
+        Me.Label33.Location = New System.Drawing.Point(12, 40)
         Me.Label33.Name = "Label33"
         Me.Label33.Size = New System.Drawing.Size(120, 22)
         Me.Label33.TabIndex = 7
-        Me.Label33.Text = "Label33"
+        Me.Label33.Text = "Segundo orden"
         '
         'Label36
         '
-        Me.Label36.Location = New System.Drawing.Point(272, 40)
+        Me.Label36.Location = New System.Drawing.Point(12, 68)
         Me.Label36.Name = "Label36"
         Me.Label36.Size = New System.Drawing.Size(120, 22)
         Me.Label36.TabIndex = 8
-        Me.Label36.Text = "Label36"
+        Me.Label36.Text = "Tercer orden"
         '
         'Label37
         '
-        Me.Label37.Location = New System.Drawing.Point(402, 40)
+        Me.Label37.Location = New System.Drawing.Point(12, 96)
         Me.Label37.Name = "Label37"
         Me.Label37.Size = New System.Drawing.Size(120, 22)
         Me.Label37.TabIndex = 9
-        Me.Label37.Text = "Label37"
+        Me.Label37.Text = "Cuarto orden"
         '
         'Label40
         '
-        Me.Label40.Location = New System.Drawing.Point(532, 40)
+        Me.Label40.Location = New System.Drawing.Point(12, 124)
         Me.Label40.Name = "Label40"
         Me.Label40.Size = New System.Drawing.Size(120, 22)
         Me.Label40.TabIndex = 10
-        Me.Label40.Text = "Label40"
+        Me.Label40.Text = "Quinto orden"
         '
         'ComboBox4
         '
-        Me.ComboBox4.Location = New System.Drawing.Point(662, 40)
+        Me.ComboBox4.Location = New System.Drawing.Point(142, 96)
         Me.ComboBox4.Name = "ComboBox4"
         Me.ComboBox4.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox4.TabIndex = 11
         '
         'ComboBox5
         '
-        Me.ComboBox5.Location = New System.Drawing.Point(12, 68)
+        Me.ComboBox5.Location = New System.Drawing.Point(142, 124)
         Me.ComboBox5.Name = "ComboBox5"
         Me.ComboBox5.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox5.TabIndex = 12
@@ -170,6 +174,7 @@ Partial Class ControlCargaVentaOrdenada
         Me.CheckBox7.Name = "CheckBox7"
         Me.CheckBox7.Size = New System.Drawing.Size(120, 22)
         Me.CheckBox7.TabIndex = 13
+        Me.CheckBox7.Visible = False
         Me.CheckBox7.Text = "CheckBox7"
         '
         'CheckBox8
@@ -178,64 +183,65 @@ Partial Class ControlCargaVentaOrdenada
         Me.CheckBox8.Name = "CheckBox8"
         Me.CheckBox8.Size = New System.Drawing.Size(120, 22)
         Me.CheckBox8.TabIndex = 14
+        Me.CheckBox8.Visible = False
         Me.CheckBox8.Text = "CheckBox8"
         '
         'cmdLimpiar4
         '
-        Me.cmdLimpiar4.Location = New System.Drawing.Point(402, 68)
+        Me.cmdLimpiar4.Location = New System.Drawing.Point(272, 96)
         Me.cmdLimpiar4.Name = "cmdLimpiar4"
         Me.cmdLimpiar4.Size = New System.Drawing.Size(120, 22)
         Me.cmdLimpiar4.TabIndex = 15
-        Me.cmdLimpiar4.Text = "cmdLimpiar4"
+        Me.cmdLimpiar4.Text = "Limpiar"
         '
         'cmdLimpiar5
         '
-        Me.cmdLimpiar5.Location = New System.Drawing.Point(532, 68)
+        Me.cmdLimpiar5.Location = New System.Drawing.Point(272, 124)
         Me.cmdLimpiar5.Name = "cmdLimpiar5"
         Me.cmdLimpiar5.Size = New System.Drawing.Size(120, 22)
         Me.cmdLimpiar5.TabIndex = 16
-        Me.cmdLimpiar5.Text = "cmdLimpiar5"
+        Me.cmdLimpiar5.Text = "Limpiar"
         '
         'txtNumSucursalDesde
         '
-        Me.txtNumSucursalDesde.Location = New System.Drawing.Point(662, 68)
+        Me.txtNumSucursalDesde.Location = New System.Drawing.Point(142, 160)
         Me.txtNumSucursalDesde.Name = "txtNumSucursalDesde"
         Me.txtNumSucursalDesde.Size = New System.Drawing.Size(120, 22)
         Me.txtNumSucursalDesde.TabIndex = 17
         '
         'txtNumSucursalHasta
         '
-        Me.txtNumSucursalHasta.Location = New System.Drawing.Point(12, 96)
+        Me.txtNumSucursalHasta.Location = New System.Drawing.Point(142, 188)
         Me.txtNumSucursalHasta.Name = "txtNumSucursalHasta"
         Me.txtNumSucursalHasta.Size = New System.Drawing.Size(120, 22)
         Me.txtNumSucursalHasta.TabIndex = 18
         '
         'lblDescripSucursalDesde
         '
-        Me.lblDescripSucursalDesde.Location = New System.Drawing.Point(142, 96)
+        Me.lblDescripSucursalDesde.Location = New System.Drawing.Point(272, 160)
         Me.lblDescripSucursalDesde.Name = "lblDescripSucursalDesde"
         Me.lblDescripSucursalDesde.Size = New System.Drawing.Size(120, 22)
         Me.lblDescripSucursalDesde.TabIndex = 19
-        Me.lblDescripSucursalDesde.Text = "lblDescripSucursalDesde"
+        Me.lblDescripSucursalDesde.Text = ""
         '
         'lblDescripSucursalHasta
         '
-        Me.lblDescripSucursalHasta.Location = New System.Drawing.Point(272, 96)
+        Me.lblDescripSucursalHasta.Location = New System.Drawing.Point(272, 188)
         Me.lblDescripSucursalHasta.Name = "lblDescripSucursalHasta"
         Me.lblDescripSucursalHasta.Size = New System.Drawing.Size(120, 22)
         Me.lblDescripSucursalHasta.TabIndex = 20
-        Me.lblDescripSucursalHasta.Text = "lblDescripSucursalHasta"
+        Me.lblDescripSucursalHasta.Text = ""
         '
         'textbox11
         '
-        Me.textbox11.Location = New System.Drawing.Point(402, 96)
+        Me.textbox11.Location = New System.Drawing.Point(142, 216)
         Me.textbox11.Name = "textbox11"
         Me.textbox11.Size = New System.Drawing.Size(120, 22)
         Me.textbox11.TabIndex = 21
         '
         'textbox12
         '
-        Me.textbox12.Location = New System.Drawing.Point(532, 96)
+        Me.textbox12.Location = New System.Drawing.Point(272, 216)
         Me.textbox12.Name = "textbox12"
         Me.textbox12.Size = New System.Drawing.Size(120, 22)
         Me.textbox12.TabIndex = 22
@@ -246,6 +252,7 @@ Partial Class ControlCargaVentaOrdenada
         Me.textbox13.Name = "textbox13"
         Me.textbox13.Size = New System.Drawing.Size(120, 22)
         Me.textbox13.TabIndex = 23
+        Me.textbox13.Visible = False
         '
         'textbox14
         '
@@ -253,6 +260,7 @@ Partial Class ControlCargaVentaOrdenada
         Me.textbox14.Name = "textbox14"
         Me.textbox14.Size = New System.Drawing.Size(120, 22)
         Me.textbox14.TabIndex = 24
+        Me.textbox14.Visible = False
         '
         'textbox15
         '
@@ -260,6 +268,7 @@ Partial Class ControlCargaVentaOrdenada
         Me.textbox15.Name = "textbox15"
         Me.textbox15.Size = New System.Drawing.Size(120, 22)
         Me.textbox15.TabIndex = 25
+        Me.textbox15.Visible = False
         '
         'textbox16
         '
@@ -267,6 +276,7 @@ Partial Class ControlCargaVentaOrdenada
         Me.textbox16.Name = "textbox16"
         Me.textbox16.Size = New System.Drawing.Size(120, 22)
         Me.textbox16.TabIndex = 26
+        Me.textbox16.Visible = False
         '
         'textbox10
         '
@@ -274,18 +284,35 @@ Partial Class ControlCargaVentaOrdenada
         Me.textbox10.Name = "textbox10"
         Me.textbox10.Size = New System.Drawing.Size(120, 22)
         Me.textbox10.TabIndex = 27
+        Me.textbox10.Visible = False
         '
         'cmdMostrar
         '
-        Me.cmdMostrar.Location = New System.Drawing.Point(532, 124)
+        Me.cmdMostrar.Location = New System.Drawing.Point(142, 252)
         Me.cmdMostrar.Name = "cmdMostrar"
         Me.cmdMostrar.Size = New System.Drawing.Size(120, 22)
         Me.cmdMostrar.TabIndex = 28
         Me.cmdMostrar.Text = "&Mostrar"
         '
+        'lblSucursal
+        '
+        Me.lblSucursal.Location = New System.Drawing.Point(12, 160)
+        Me.lblSucursal.Name = "lblSucursal"
+        Me.lblSucursal.Size = New System.Drawing.Size(120, 22)
+        Me.lblSucursal.TabIndex = 29
+        Me.lblSucursal.Text = "Desde / Hasta Sucursal"
+        '
+        'lblFecha
+        '
+        Me.lblFecha.Location = New System.Drawing.Point(12, 216)
+        Me.lblFecha.Name = "lblFecha"
+        Me.lblFecha.Size = New System.Drawing.Size(120, 22)
+        Me.lblFecha.TabIndex = 30
+        Me.lblFecha.Text = "Desde / Hasta Fecha"
+        '
         'controlcargaventaordenada
         '
-        Me.ClientSize = New System.Drawing.Size(792, 206)
+        Me.ClientSize = New System.Drawing.Size(540, 290)
         Me.Controls.Add(Me.ComboBox3)
         Me.Controls.Add(Me.ComboBox2)
         Me.Controls.Add(Me.ComboBox1)
@@ -315,8 +342,10 @@ Partial Class ControlCargaVentaOrdenada
         Me.Controls.Add(Me.textbox16)
         Me.Controls.Add(Me.textbox10)
         Me.Controls.Add(Me.cmdMostrar)
+        Me.Controls.Add(Me.lblSucursal)
+        Me.Controls.Add(Me.lblFecha)
         Me.Name = "ControlCargaVentaOrdenada"
-        Me.Text = "ControlCargaVentaOrdenada"
+        Me.Text = "Control de Carga de Ventas"
         Me.ResumeLayout(False)
     End Sub
 End Class

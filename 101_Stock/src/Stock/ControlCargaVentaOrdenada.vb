@@ -2,45 +2,44 @@ Namespace Stock
 ''' <summary>
 ''' Control de Carga de Ventas con criterios de ordenación (Informes > Ventas): the sales in force
 ''' of the range of branches and of dates (textbox11, textbox12), listed as Control de Carga de
-''' Ventas in the order of up to three criteria chosen in ComboBox1..3 (cmdLimpiar1..3 clear each).
+''' Ventas in the order of up to five criteria chosen in ComboBox1..5 (cmdLimpiar1..5 clear each).
 ''' </summary>
 Partial Public Class ControlCargaVentaOrdenada
     Dim condicion As String
 
     ''' <summary>The criteria of the combos and the columns of the listing that they order by.</summary>
-    Private ReadOnly criterios As New Dictionary(Of String, String) From {
+    Private ReadOnly columnasOrden As New Dictionary(Of String, String) From {
         {"Fecha", "V.FECHAVENTA"}, {"Comprobante", "TC.DESCOMPROBANTE, V.NUMVENTA"}, {"Cliente", "CL.APELLIDO, CL.NOMBRE"},
         {"Vendedor", "VE.DESVENDEDOR"}, {"Sucursal", "S.DESSUCURSAL"}, {"Total", "V.TOTALVENTA"}}
 
     Private Sub ControlCargaVentaOrdenada_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         AsignarEventos(Me)
-        Text = "Control de Carga de Ventas"
-        Label21.Text = "Primer orden" : Label33.Text = "Segundo orden" : Label36.Text = "Tercer orden"
-        Label37.Text = "Desde / Hasta Sucursal" : Label40.Text = "Desde / Hasta Fecha"
-        For Each combo As ComboBox In {ComboBox1, ComboBox2, ComboBox3}
+        For Each combo As ComboBox In Criterios()
             combo.DropDownStyle = ComboBoxStyle.DropDownList
             combo.Items.Clear()
-            combo.Items.AddRange(criterios.Keys.ToArray())
-        Next
-        For Each boton As Button In {cmdLimpiar1, cmdLimpiar2, cmdLimpiar3}
-            boton.Text = "Limpiar"
+            combo.Items.AddRange(columnasOrden.Keys.ToArray())
         Next
         Limpiar()
     End Sub
 
     Private Sub Limpiar()
+        For Each combo As ComboBox In Criterios()
+            combo.SelectedIndex = -1
+        Next
         ComboBox1.SelectedIndex = 0
-        ComboBox2.SelectedIndex = -1
-        ComboBox3.SelectedIndex = -1
         txtNumSucursalDesde.Text = "" : txtNumSucursalHasta.Text = ""
         lblDescripSucursalDesde.Text = "" : lblDescripSucursalHasta.Text = ""
         textbox11.Text = Format(New Date(Today.Year, Today.Month, 1), "dd/MM/yyyy")
         textbox12.Text = Format(Today, "dd/MM/yyyy")
     End Sub
 
-    Private Sub cmdLimpiar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLimpiar1.Click, cmdLimpiar2.Click, cmdLimpiar3.Click
-        Dim combos As ComboBox() = {ComboBox1, ComboBox2, ComboBox3}
-        combos(Array.IndexOf({cmdLimpiar1, cmdLimpiar2, cmdLimpiar3}, sender)).SelectedIndex = -1
+    ''' <summary>The combos of the criteria, first to fifth.</summary>
+    Private Function Criterios() As ComboBox()
+        Return {ComboBox1, ComboBox2, ComboBox3, ComboBox4, ComboBox5}
+    End Function
+
+    Private Sub cmdLimpiar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLimpiar1.Click, cmdLimpiar2.Click, cmdLimpiar3.Click, cmdLimpiar4.Click, cmdLimpiar5.Click
+        Criterios()(Array.IndexOf({cmdLimpiar1, cmdLimpiar2, cmdLimpiar3, cmdLimpiar4, cmdLimpiar5}, sender)).SelectedIndex = -1
     End Sub
 
     ''' <summary>
@@ -75,8 +74,8 @@ Partial Public Class ControlCargaVentaOrdenada
         condicion = funcion.armar_condiciones_informe("", "S.NUMSUCURSAL", txtNumSucursalDesde, txtNumSucursalHasta, 25, 0)
         condicion = funcion.armar_condiciones_informe(condicion, "V.FECHAVENTA", textbox11, textbox12, 10, 1)
         Dim orden As New List(Of String)
-        For Each combo As ComboBox In {ComboBox1, ComboBox2, ComboBox3}
-            If combo.SelectedItem IsNot Nothing AndAlso Not orden.Contains(criterios(CStr(combo.SelectedItem))) Then orden.Add(criterios(CStr(combo.SelectedItem)))
+        For Each combo As ComboBox In Criterios()
+            If combo.SelectedItem IsNot Nothing AndAlso Not orden.Contains(columnasOrden(CStr(combo.SelectedItem))) Then orden.Add(columnasOrden(CStr(combo.SelectedItem)))
         Next
         orden.Add("V.FECHAVENTA, V.NUMVENTA")
         Ver = New VerInformes
