@@ -61,7 +61,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub ComisiónDeVendedoresPorPrdoctosToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComisiónDeVendedoresPorPrdoctosToolStripMenuItem.Click
-        Dim comision As New ComisionPorProducto1()
+        Dim comision As New ComisionPorProducto11()
         ModuloCodigo = "Listado de Comisiones"
 
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
@@ -152,7 +152,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub PorCantidadToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PorCantidadToolStripMenuItem.Click
-        Dim compras As New EstadisticoComprasCantidad()
+        Dim compras As New EstadisticoComprasCant()
         ' The purchase statistics handlers pass separate module names for quantity and amount, so
         ' each can be granted on its own.
         ModuloCodigo = "Estadístico de Compras por Cantidad"
