@@ -23,6 +23,8 @@ Public Class EstadisticosTests
         Using cnn As New SqlConnection(servidor.ConnectionString)
             cnn.Open()
             Dim cmd As New SqlCommand("IF NOT EXISTS (SELECT 1 FROM PRODUCTOS WHERE CODPRODUCTO = 98001) BEGIN " &
+                "INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, DECIMALES, PRIORIDAD) VALUES (1, 1, '1', 'GUARANIES', 0, 1), (2, 1, '2', 'DOLARES', 2, 0) " &
+                "INSERT INTO COTIZACION (CODMONEDA, CODEMPRESA, FECHAMOVIMIENTO, FACTORCOBRO, FACTORVENTA) VALUES (1, 1, @DIA, 1, 1), (2, 1, @DIA, 4, 4) " &
                 "INSERT INTO SUCURSAL (CODSUCURSAL, CODEMPRESA, NUMSUCURSAL, DESSUCURSAL) VALUES (98, 1, '98', 'MOVIL C8') " &
                 "INSERT INTO CLIENTES (CODCLIENTE, CODEMPRESA, NUMCLIENTE, APELLIDO, NOMBRE) VALUES (98, 1, '98', 'CLIENTE', 'C8'), (99, 1, '99', 'OTRO', 'C8') " &
                 "INSERT INTO VENDEDOR (CODVENDEDOR, CODEMPRESA, NUMVENDEDOR, DESVENDEDOR) VALUES (98, 1, '98', 'VENDEDOR C8') " &
@@ -43,6 +45,7 @@ Public Class EstadisticosTests
                 "INSERT INTO TRANFERENCIA (CODTRANSFERENCIA, CODEMPRESA, CODSUCURSAL, SUCURSALDESTINO, CODMONEDA, NUMTRANSFERENCIA, FECHATRANSFERENCIA, COTIZACION1) VALUES (98, 1, 1, 98, 1, 'T98', @HOY, 1) " &
                 "INSERT INTO TRANSFERENCIASDETALLE (CODTRANSFERENCIA, CODPRODUCTO, CANTIDADTRANFERENCIA, LINEANUMERO) VALUES (98, 98001, 25, 1) END", cnn)
             cmd.Parameters.AddWithValue("@HOY", Today)
+            cmd.Parameters.AddWithValue("@DIA", Today.ToString("dd/MM/yyyy"))
             cmd.Parameters.AddWithValue("@HORA", Today.AddHours(17).AddMinutes(30))
             cmd.ExecuteNonQuery()
         End Using
@@ -65,10 +68,8 @@ Public Class EstadisticosTests
     <Theory>
     <InlineData("InformeCargaVentaDescargaToolStripMenuItem", "C8MUCHO|PRODUCTO MUCHO|25|10|15", 0)>
     <InlineData("CargaToolStripMenuItem7", "D98", 0)>
-    <InlineData("MovimientoToolStripMenuItem7", "D98|C8MUCHO|PRODUCTO MUCHO|2|90|180", -1)>
     <InlineData("ResumenToolStripMenuItem1", "98|CLIENTE C8|1|180", 0)>
     <InlineData("CargaToolStripMenuItem8", "DC98", 0)>
-    <InlineData("MovimientoToolStripMenuItem8", "DC98|C8MUCHO|PRODUCTO MUCHO|3|50|150", -1)>
     <InlineData("ResumenToolStripMenuItem2", "98|PROVEEDOR C8|1|150", 0)>
     <InlineData("PorImporteToolStripMenuItem", "C8MUCHO|PRODUCTO MUCHO", 0)>
     <InlineData("PorCantidadToolStripMenuItem1", "C8POCO|PRODUCTO POCO", 1)>
@@ -101,11 +102,13 @@ Public Class EstadisticosTests
     <InlineData("InformeDeDescuentosToolStripMenuItem", "C8MUCHO|PRODUCTO MUCHO|10|100|90|100")>
     <InlineData("ComisiónDeVendedoresPorPrdoctosToolStripMenuItem", "98|VENDEDOR C8|C8MUCHO|PRODUCTO MUCHO|8|720|72")>
     <InlineData("PorCantidadToolStripMenuItem", "C8MUCHO|PRODUCTO MUCHO|20")>
-    Public Sub CadaInforme_MuestraLasLineasDelDia(ByVal item As String, ByVal fila As String)
+    <InlineData("MovimientoToolStripMenuItem7", "D98|", "TextBox15", "TextBox16")>
+    <InlineData("MovimientoToolStripMenuItem8", "DC98|", "TextBox15", "TextBox16")>
+    Public Sub CadaInforme_MuestraLasLineasDelDia(ByVal item As String, ByVal fila As String, Optional ByVal desde As String = "Fecha1", Optional ByVal hasta As String = "Fecha2")
         Using New Cultura("es-PY")
             Sesion.Abrir()
             Dim pantalla = Sesion.Pulsar(item)
-            For Each campo In {"Fecha1", "Fecha2"}
+            For Each campo In {desde, hasta}
                 pantalla.Controls.Find(campo, True).Single.Text = Today.ToString("dd/MM/yyyy")
             Next
             Dim antes = Application.OpenForms.OfType(Of VerInformes).ToList

@@ -89,6 +89,38 @@ Partial Public Class Informes
     End Function
 
     ''' <summary>
+    ''' The lines of the sales returns in force of the ranges. The condition uses D (DEVOLUCION), S,
+    ''' P and C (CLIENTES); orden lists the columns to sort by.
+    ''' </summary>
+    Public Function infMovimientoDevolucion(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicion As String, ByVal orden As String) As DataSet
+        Return Listado("MovimientoDevolucion",
+            "SELECT * FROM (SELECT RTRIM(S.DESSUCURSAL) AS SUCURSAL, RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS TIPOCOMPROBANTE, RTRIM(D.NUMDEVOLUCION) AS NROCOMPROBANTE, " &
+            "D.FECHADEVOLUCION, LTRIM(RTRIM(ISNULL(C.APELLIDO, '')) + ' ' + RTRIM(ISNULL(C.NOMBRE, ''))) AS CLIENTE, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, " &
+            "RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, ISNULL(DD.CANTIDADDEVUELTA, 0) AS CANTIDAD, ISNULL(DD.PRECIOBRUTO, 0) AS COSTOULTIMO, " &
+            "ISNULL(DD.CANTIDADDEVUELTA, 0) * ISNULL(DD.PRECIOBRUTO, 0) AS TOTALDEVOLUCION, @P0 AS FECHADESDE, @P1 AS FECHAHASTA, @EMPRESADES AS EMPRESA " &
+            "FROM DEVOLUCION D INNER JOIN DEVOLUCIONDETALLE DD ON DD.CODDEVOLUCION = D.CODDEVOLUCION INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = DD.CODPRODUCTO " &
+            "LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = D.CODSUCURSAL LEFT JOIN CLIENTES C ON C.CODCLIENTE = D.CODCLIENTE " &
+            "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = D.CODCOMPROBANTE WHERE D.CODEMPRESA = @EMPRESA AND ISNULL(D.ESTADO, 0) = 0 " & condicion & ") M",
+            "", orden, fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' The lines of the purchase returns of the ranges. The condition uses DC (DEVOLUCIONCOMPRA), S,
+    ''' P and PRO (PROVEEDOR); orden lists the columns to sort by.
+    ''' </summary>
+    Public Function infMovimientoDevolucionCompras(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicion As String, ByVal orden As String) As DataSet
+        Return Listado("MovimientoDevolucionCompras",
+            "SELECT * FROM (SELECT RTRIM(S.DESSUCURSAL) AS SUCURSAL, RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS TIPOCOMPROBANTE, RTRIM(DC.NUMDEVOLUCION) AS NROCOMPROBANTE, " &
+            "DC.FECHADEVOLUCION, RTRIM(ISNULL(PRO.NOMBRE, '')) AS PROVEEDOR, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, " &
+            "ISNULL(DD.CANTIDADDEVUELTA, 0) AS CANTIDAD, ISNULL(DD.COSTONETO, 0) AS COSTOUNITARIO, ISNULL(DD.CANTIDADDEVUELTA, 0) * ISNULL(DD.COSTONETO, 0) AS TOTALDEVOLUCION, " &
+            "@P0 AS FECHADESDE, @P1 AS FECHAHASTA, @EMPRESADES AS EMPRESA " &
+            "FROM DEVOLUCIONCOMPRA DC INNER JOIN DEVOLUCIONCOMPRADETALLE DD ON DD.CODDEVOLUCION = DC.CODDEVOLUCION INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = DD.CODPRODUCTO " &
+            "LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = DC.CODSUCURSAL LEFT JOIN PROVEEDOR PRO ON PRO.CODPROVEEDOR = DC.CODPROVEEDOR " &
+            "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = DC.CODCOMPROBANTE WHERE DC.CODEMPRESA = @EMPRESA " & condicion & ") M",
+            "", orden, fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>
     ''' The quantities bought per product and branch in the range. The condition uses C (COMPRAS)
     ''' and S (SUCURSAL).
     ''' </summary>

@@ -87,7 +87,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub MovimientoToolStripMenuItem7_Click(sender As Object, e As EventArgs) Handles MovimientoToolStripMenuItem7.Click
-        Dim movimiento As New MovimientoDevolucion()
+        Dim movimiento As New RangoMovimientoDevolucion()
         ModuloCodigo = "Movimiento de Productos en Devolución"
 
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
@@ -125,7 +125,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub MovimientoToolStripMenuItem8_Click(sender As Object, e As EventArgs) Handles MovimientoToolStripMenuItem8.Click
-        Dim movimiento As New MovimientoDevolucionCompra()
+        Dim movimiento As New RangoMovimientoDevolucionCompras()
         ' The summary handler below checks this same module, so this movement report and that
         ' summary share one permission.
         ModuloCodigo = "Movimiento de Productos en Compra"

@@ -1179,5 +1179,17 @@ Partial Public Class RangoMovimientoDevolucion
     Private Sub TextBox7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox7.TextChanged
 
     End Sub
+    ''' <summary>
+    ''' Shows the lines of the sales returns of the ranges (condiciones) in the order that ArmarOrden built.
+    ''' </summary>
+    Private Sub MovimientoDevolucion()
+        Ver = New VerInformes
+        reporte = New Reportes.infMovimientoDevolucion
+        reporte.SetDataSource(informe.infMovimientoDevolucion(TextBox15.Text, TextBox16.Text, condiciones, orden))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
 End Class
 End Namespace

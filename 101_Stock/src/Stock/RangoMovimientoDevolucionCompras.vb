@@ -1169,5 +1169,17 @@ Partial Public Class RangoMovimientoDevolucionCompras
     Private Sub TextBox15_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox15.TextChanged
 
     End Sub
+    ''' <summary>
+    ''' Shows the lines of the purchase returns of the ranges (condiciones) in the order that ArmarOrden built.
+    ''' </summary>
+    Private Sub infMovimientoDevolucionCompras()
+        Ver = New VerInformes
+        reporte = New Reportes.infMovimientoDevolucionCompras
+        reporte.SetDataSource(informe.infMovimientoDevolucionCompras(TextBox15.Text, TextBox16.Text, condiciones, orden))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
 End Class
 End Namespace

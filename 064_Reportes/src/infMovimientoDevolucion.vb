@@ -1,0 +1,39 @@
+Namespace Reportes
+''' <summary>
+''' The report of Informes > Devoluciones de Ventas > Movimiento (RangoMovimientoDevolucion): the lines returned.
+''' </summary>
+Public Class infMovimientoDevolucion
+    Inherits CrystalDecisions.CrystalReports.Engine.ReportClass
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    Public Overrides Property ResourceName() As String
+        Get
+            Return "infMovimientoDevolucion.rpt"
+        End Get
+        Set
+            'Do nothing
+        End Set
+    End Property
+
+    Public Overrides Property NewGenerator() As Boolean
+        Get
+            Return True
+        End Get
+        Set
+            'Do nothing
+        End Set
+    End Property
+
+    Public Overrides Property FullResourceName() As String
+        Get
+            Return "Reportes.infMovimientoDevolucion.rpt"
+        End Get
+        Set
+            'Do nothing
+        End Set
+    End Property
+End Class
+End Namespace

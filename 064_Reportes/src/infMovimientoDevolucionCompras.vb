@@ -1,0 +1,39 @@
+Namespace Reportes
+''' <summary>
+''' The report of Informes > Devoluciones de Compras > Movimiento (RangoMovimientoDevolucionCompras): the lines returned to suppliers.
+''' </summary>
+Public Class infMovimientoDevolucionCompras
+    Inherits CrystalDecisions.CrystalReports.Engine.ReportClass
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    Public Overrides Property ResourceName() As String
+        Get
+            Return "infMovimientoDevolucionCompras.rpt"
+        End Get
+        Set
+            'Do nothing
+        End Set
+    End Property
+
+    Public Overrides Property NewGenerator() As Boolean
+        Get
+            Return True
+        End Get
+        Set
+            'Do nothing
+        End Set
+    End Property
+
+    Public Overrides Property FullResourceName() As String
+        Get
+            Return "Reportes.infMovimientoDevolucionCompras.rpt"
+        End Get
+        Set
+            'Do nothing
+        End Set
+    End Property
+End Class
+End Namespace
