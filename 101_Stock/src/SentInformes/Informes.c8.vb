@@ -121,6 +121,24 @@ Partial Public Class Informes
     End Function
 
     ''' <summary>
+    ''' The amounts bought (purchases in force) of each product in each branch and month from
+    ''' fechaDesde to fechaHasta (dd/MM/yyyy). The condition uses S, P, F, L, R, CO (COLOR) and
+    ''' T (TALLE).
+    ''' </summary>
+    Public Function infEstadisticoComprasImporte(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicion As String) As DataSet
+        Return Listado("EstadisticoComprasImporte",
+            "SELECT RTRIM(MAX(S.DESSUCURSAL)) AS SUCURSAL, RTRIM(MAX(P.CODIGOBARRA)) AS CODIGOBARRA, RTRIM(MAX(P.DESPRODUCTO)) AS DESPRODUCTO, " &
+            "YEAR(C.FECHACOMPRA) * 100 + MONTH(C.FECHACOMPRA) AS MES, SUM(ISNULL(D.CANTIDADCOMPRA, 0) * ISNULL(D.COSTOUNITARIO, 0)) AS IMPORTE, " &
+            "@P0 AS FECHADESDE, @P1 AS FECHAHASTA, @EMPRESADES AS EMPRESA " &
+            "FROM COMPRAS C INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA " &
+            "LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO LEFT JOIN COLOR CO ON CO.NUMCOLOR = P.NUMCOLOR AND CO.CODEMPRESA = P.COL_CODEMPRESA " &
+            "LEFT JOIN TALLE T ON T.NUMTALLE = P.NUMTALLE AND T.CODEMPRESA = P.TAL_CODEMPRESA " &
+            "WHERE C.CODEMPRESA = @EMPRESA AND ISNULL(C.ESTADO, 0) = 0 AND C.FECHACOMPRA >= CAST(@P0 AS DATETIME) AND C.FECHACOMPRA < DATEADD(DAY, 1, CAST(@P1 AS DATETIME)) " & condicion &
+            " GROUP BY C.CODSUCURSAL, D.CODPRODUCTO, YEAR(C.FECHACOMPRA) * 100 + MONTH(C.FECHACOMPRA)", "", "SUCURSAL, DESPRODUCTO, MES", fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>
     ''' The quantities bought per product and branch in the range. The condition uses C (COMPRAS)
     ''' and S (SUCURSAL).
     ''' </summary>

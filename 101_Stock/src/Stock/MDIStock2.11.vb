@@ -166,7 +166,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub PorImporteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PorImporteToolStripMenuItem.Click
-        Dim compras As New EstadisticoComprasImporte()
+        Dim compras As New RangoEstadisticoCompras()
         ModuloCodigo = "Estadístico de Compras por Importe"
 
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then

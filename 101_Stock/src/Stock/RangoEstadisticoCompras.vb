@@ -356,7 +356,7 @@ Partial Public Class RangoEstadisticoCompras
         If frmBuscar.DialogResult = Windows.Forms.DialogResult.OK Then
             ' The result is read before Dispose because it comes from the dialog instance.
             Dim result As parametros = frmBuscar.ResultadoBusqueda()
-            campo_clave_tablas = result.CodBuscar()
+            campo_clave_tablas = result.CodBuscar
         End If
         ' A form shown with ShowDialog is not disposed when it closes, so it is released here.
         frmBuscar.Dispose()
@@ -374,7 +374,7 @@ Partial Public Class RangoEstadisticoCompras
         buscar.ShowDialog()
         If buscar.DialogResult = Windows.Forms.DialogResult.OK Then
             Dim result As parametros = buscar.ResultadoBusqueda()
-            campo_clave_tablas = result.CodBuscar()
+            campo_clave_tablas = result.CodBuscar
         End If
         buscar.Dispose()
     End Sub
@@ -395,7 +395,7 @@ Partial Public Class RangoEstadisticoCompras
         buscar.ShowDialog()
         If buscar.DialogResult = Windows.Forms.DialogResult.OK Then
             Dim result As parametros = buscar.ResultadoBusqueda()
-            campo_clave_tablas = result.CodBuscar()
+            campo_clave_tablas = result.CodBuscar
         End If
         buscar.Dispose()
     End Sub
@@ -1286,6 +1286,19 @@ Partial Public Class RangoEstadisticoCompras
 
     Private Sub TextBox15_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox15.TextChanged
 
+    End Sub
+    ''' <summary>
+    ''' Shows the amounts bought of each product in each branch and month from fechadesde to
+    ''' fechahasta, for the ranges of condiciones.
+    ''' </summary>
+    Private Sub EstadisticoCompras()
+        Ver = New VerInformes
+        reporte = New Reportes.infEstadisticoComprasImportePorSucursal
+        reporte.SetDataSource(informe.infEstadisticoComprasImporte(fechadesde, fechahasta, condiciones))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
     End Sub
 End Class
 End Namespace
