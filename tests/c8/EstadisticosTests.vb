@@ -71,7 +71,6 @@ Public Class EstadisticosTests
     <InlineData("ResumenToolStripMenuItem1", "98|CLIENTE C8|1|180", 0)>
     <InlineData("CargaToolStripMenuItem8", "DC98", 0)>
     <InlineData("ResumenToolStripMenuItem2", "98|PROVEEDOR C8|1|150", 0)>
-    <InlineData("PorCantidadToolStripMenuItem1", "C8POCO|PRODUCTO POCO", 1)>
     <InlineData("PorImporteToolStripMenuItem1", "C8MUCHO|PRODUCTO MUCHO", 0)>
     <InlineData("PorUtilidadToolStripMenuItem", "C8MUCHO|PRODUCTO MUCHO|10|900|500|400", 0)>
     <InlineData("PorCantidadToolStripMenuItem2", "C8MUCHO|PRODUCTO MUCHO|10", 0)>
@@ -104,6 +103,7 @@ Public Class EstadisticosTests
     <InlineData("MovimientoToolStripMenuItem7", "D98|", "TextBox15", "TextBox16")>
     <InlineData("MovimientoToolStripMenuItem8", "DC98|", "TextBox15", "TextBox16")>
     <InlineData("PorImporteToolStripMenuItem", "C8MUCHO|PRODUCTO MUCHO|{MES}|1000|", "TextBox15", "TextBox16")>
+    <InlineData("PorCantidadToolStripMenuItem1", "C8MUCHO|PRODUCTO MUCHO|{MES}|10|", "TextBox15", "TextBox16")>
     Public Sub CadaInforme_MuestraLasLineasDelDia(ByVal item As String, ByVal fila As String, Optional ByVal desde As String = "Fecha1", Optional ByVal hasta As String = "Fecha2")
         Using New Cultura("es-PY")
             Sesion.Abrir()

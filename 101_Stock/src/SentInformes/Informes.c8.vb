@@ -139,6 +139,19 @@ Partial Public Class Informes
     End Function
 
     ''' <summary>
+    ''' The quantities sold (sales in force) of each product in each branch and month from fechaDesde
+    ''' to fechaHasta (dd/MM/yyyy). The condition uses V, S, P, F, L and R.
+    ''' </summary>
+    Public Function infEstadisticoVentasCantidad(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicion As String) As DataSet
+        Return Listado("EstadisticoVentasCantidad",
+            "SELECT RTRIM(MAX(S.DESSUCURSAL)) AS SUCURSAL, RTRIM(MAX(P.CODIGOBARRA)) AS CODIGOBARRA, RTRIM(MAX(P.DESPRODUCTO)) AS DESPRODUCTO, " &
+            "YEAR(V.FECHAVENTA) * 100 + MONTH(V.FECHAVENTA) AS MES, SUM(ISNULL(D.CANTIDADVENTA, 0)) AS CANTIDAD, " &
+            "@P0 AS FECHADESDE, @P1 AS FECHAHASTA, @EMPRESADES AS EMPRESA " & VentasProducto &
+            "AND V.FECHAVENTA >= CAST(@P0 AS DATETIME) AND V.FECHAVENTA < DATEADD(DAY, 1, CAST(@P1 AS DATETIME)) " & condicion &
+            " GROUP BY V.CODSUCURSAL, D.CODPRODUCTO, YEAR(V.FECHAVENTA) * 100 + MONTH(V.FECHAVENTA)", "", "SUCURSAL, DESPRODUCTO, MES", fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>
     ''' The quantities bought per product and branch in the range. The condition uses C (COMPRAS)
     ''' and S (SUCURSAL).
     ''' </summary>

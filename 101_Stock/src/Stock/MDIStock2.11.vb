@@ -178,7 +178,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub PorCantidadToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles PorCantidadToolStripMenuItem1.Click
-        Dim ventas As New EstadisticoVentasCantidad()
+        Dim ventas As New RangoEstadisticoVentasCantidad()
         ' The sales statistics by quantity, amount and profit each pass their own module name, so
         ' each is checked separately.
         ModuloCodigo = "Estadístico de Ventas por Cantidad"

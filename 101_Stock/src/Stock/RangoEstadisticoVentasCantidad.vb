@@ -724,15 +724,15 @@ Partial Public Class RangoEstadisticoVentasCantidad
     ''' </summary>
     Sub MesesAfectados()
         If TextBox15.Text.Trim = "" And TextBox16.Text.Trim = "" Then
-            fechadesde = "01/01/" + Cadenas.Derecha(Date.Now.ToShortDateString, 4)
-            fechahasta = "31/12/" + Cadenas.Derecha(Date.Now.ToShortDateString, 4)
+            fechadesde = "01/01/" + Funcion.Cadenas.Derecha(Date.Now.ToShortDateString, 4)
+            fechahasta = "31/12/" + Funcion.Cadenas.Derecha(Date.Now.ToShortDateString, 4)
         Else
             If TextBox16.Text.Trim = "" Then
                 fechadesde = TextBox15.Text
-                fechahasta = "31/12/" + Cadenas.Derecha(TextBox15.Text, 4)
+                fechahasta = "31/12/" + Funcion.Cadenas.Derecha(TextBox15.Text, 4)
             Else
                 If TextBox15.Text.Trim = "" Then
-                    fechadesde = "01/01/" + Cadenas.Derecha(TextBox16.Text, 4)
+                    fechadesde = "01/01/" + Funcion.Cadenas.Derecha(TextBox16.Text, 4)
                     fechahasta = TextBox16.Text
                 Else
                     fechadesde = TextBox15.Text
@@ -893,7 +893,7 @@ Partial Public Class RangoEstadisticoVentasCantidad
                     ' A range may not cross years. It compares the last four characters of each
                     ' text, so it depends on the year ending the date string, which keeps it in
                     ' step with MesesAfectados.
-                    If Cadenas.Derecha(TextBox15.Text, 4) <> Cadenas.Derecha(TextBox16.Text, 4) Then
+                    If Funcion.Cadenas.Derecha(TextBox15.Text, 4) <> Funcion.Cadenas.Derecha(TextBox16.Text, 4) Then
                         Mensaje("La Fecha Hasta debe estar dentro del mismo año")
                         TextBox16.Text = ""
                         TextBox16.Focus()
@@ -913,6 +913,19 @@ Partial Public Class RangoEstadisticoVentasCantidad
 
     Private Sub TextBox16_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox16.TextChanged
 
+    End Sub
+    ''' <summary>
+    ''' Shows the quantities sold of each product in each branch and month from fechadesde to
+    ''' fechahasta, for the ranges of condiciones.
+    ''' </summary>
+    Private Sub EstadisticoCompras()
+        Ver = New VerInformes
+        reporte = New Reportes.infEstadisticoVentasCantidad
+        reporte.SetDataSource(informe.infEstadisticoVentasCantidad(fechadesde, fechahasta, condiciones))
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
     End Sub
 End Class
 End Namespace
