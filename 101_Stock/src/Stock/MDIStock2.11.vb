@@ -61,7 +61,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub ComisiónDeVendedoresPorPrdoctosToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComisiónDeVendedoresPorPrdoctosToolStripMenuItem.Click
-        Dim comision As New ComisionPorProducto1()
+        Dim comision As New ComisionPorProducto11()
         ModuloCodigo = "Listado de Comisiones"
 
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
@@ -87,7 +87,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub MovimientoToolStripMenuItem7_Click(sender As Object, e As EventArgs) Handles MovimientoToolStripMenuItem7.Click
-        Dim movimiento As New MovimientoDevolucion()
+        Dim movimiento As New RangoMovimientoDevolucion()
         ModuloCodigo = "Movimiento de Productos en Devolución"
 
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
@@ -125,7 +125,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub MovimientoToolStripMenuItem8_Click(sender As Object, e As EventArgs) Handles MovimientoToolStripMenuItem8.Click
-        Dim movimiento As New MovimientoDevolucionCompra()
+        Dim movimiento As New RangoMovimientoDevolucionCompras()
         ' The summary handler below checks this same module, so this movement report and that
         ' summary share one permission.
         ModuloCodigo = "Movimiento de Productos en Compra"
@@ -152,7 +152,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub PorCantidadToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PorCantidadToolStripMenuItem.Click
-        Dim compras As New EstadisticoComprasCantidad()
+        Dim compras As New EstadisticoComprasCant()
         ' The purchase statistics handlers pass separate module names for quantity and amount, so
         ' each can be granted on its own.
         ModuloCodigo = "Estadístico de Compras por Cantidad"
@@ -166,7 +166,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub PorImporteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PorImporteToolStripMenuItem.Click
-        Dim compras As New EstadisticoComprasImporte()
+        Dim compras As New RangoEstadisticoCompras()
         ModuloCodigo = "Estadístico de Compras por Importe"
 
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
@@ -178,7 +178,7 @@ Partial Public Class MDIStock2
     End Sub
 
     Private Sub PorCantidadToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles PorCantidadToolStripMenuItem1.Click
-        Dim ventas As New EstadisticoVentasCantidad()
+        Dim ventas As New RangoEstadisticoVentasCantidad()
         ' The sales statistics by quantity, amount and profit each pass their own module name, so
         ' each is checked separately.
         ModuloCodigo = "Estadístico de Ventas por Cantidad"
