@@ -143,7 +143,7 @@ Public Class MovimientosTests
     End Sub
 
     <Fact>
-    Public Sub OrdenCompra_GrabaLaOrdenConSusLineas_YNumeraDesdeElPuntoDeExpedicion()
+    Public Sub OrdenCompra_GrabaLaOrdenConSusLineas_NumeraDesdeElPuntoDeExpedicion_YModificaSinPerderLineas()
         Using New Cultura("es-PY")
             Dim f As New OrdenCompra
             Cerrando(Sub()
@@ -158,9 +158,13 @@ Public Class MovimientosTests
                          f.txtFocus.Text = "linea"
                          Evento(f.txtFocus, "OnGotFocus")
                          f.cmdGrabar.PerformClick()
+                         f.cmdModificar.PerformClick()
+                         f.TextBox18.Text = "30 DIAS"
+                         f.cmdGrabar.PerformClick()
                          f.Close()
                      End Sub)
         End Using
+        Assert.Equal("30 DIAS", CStr(Ejecutar("SELECT RTRIM(PLAZOENTREGA) FROM ORDENCOMPRA WHERE CODCOMPROBANTE = 42")))
         Assert.Equal("1", CStr(Ejecutar("SELECT RTRIM(NUMORDENCOMPRA) FROM ORDENCOMPRA WHERE CODPROVEEDOR = 1 AND CODCOMPROBANTE = 42")))
         Assert.Equal(2000D, CDec(Ejecutar("SELECT SUM(CANTIDAD * COSTO) FROM ORDENCOMPRADETALLE WHERE CODPRODUCTO = 31")))
         Assert.Equal(1L, CLng(Ejecutar("SELECT ULTIMO FROM DETPC WHERE CODCOMPROBANTE = 42")))
