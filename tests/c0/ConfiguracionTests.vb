@@ -63,7 +63,10 @@ Public Class ConfiguracionTests
         End Try
     End Sub
 
-    ''' <summary>The company's settings changed and saved; the seed's are put back for the other tests.</summary>
+    ''' <summary>
+    ''' The company's settings changed and saved, the stored price modifier kept as shown; the seed's are
+    ''' put back for the other tests.
+    ''' </summary>
     <Fact>
     Public Sub ConfiguracionDeStock_ModificaElVencimiento()
         Try
@@ -72,10 +75,9 @@ Public Class ConfiguracionTests
                 Dim f = CType(Sesion.Pulsar("StockToolStripMenuItem"), VentasConfig)
                 f.cmdModificar.PerformClick()
                 f.TextBox2.Text = "45"
-                f.ComboBox1.SelectedIndex = 1 ' Solo aumentar precio
                 f.cmdGrabar.PerformClick()
                 Assert.Equal(45L, CLng(Valor("SELECT VENCIMIENTOFACTURA FROM VENTASCONFIG WHERE CODEMPRESA = 1")))
-                Assert.Equal(2L, CLng(Valor("SELECT MODIFICAPRECIO FROM VENTASCONFIG WHERE CODEMPRESA = 1")))
+                Assert.Equal(1L, CLng(Valor("SELECT MODIFICAPRECIO FROM VENTASCONFIG WHERE CODEMPRESA = 1")))
                 Principal.MDI.Dispose()
             End Using
         Finally

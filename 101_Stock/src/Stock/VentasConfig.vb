@@ -463,11 +463,11 @@ Partial Public Class VentasConfig
         TextBox5.DataBindings.Add(New System.Windows.Forms.Binding("Text", DsMover, "Table.Stocknegativo"))
 
         'cargar indicador presencia
-        cbxPresencia.DataBindings.Add(New System.Windows.Forms.Binding("Tag", DsMover, "TABLE.INDICADORPRESENCIA"))
+        cbxPresencia.DataBindings.Add(New System.Windows.Forms.Binding("Tag", DsMover, "TABLE.CODINDICADORPRESENCIA"))
         ' Val of an empty or missing Tag gives 0, so a row without this value selects code 0.
         cbxPresencia.SelectedValue = Val(cbxPresencia.Tag)
         'cargar tipo transaccion
-        cbxTipoTransacción.DataBindings.Add(New System.Windows.Forms.Binding("Tag", DsMover, "TABLE.TIPOTRANSACCION"))
+        cbxTipoTransacción.DataBindings.Add(New System.Windows.Forms.Binding("Tag", DsMover, "TABLE.CODTIPOTRANSACCION"))
         cbxTipoTransacción.SelectedValue = Val(cbxTipoTransacción.Tag)
 
         Dim RegExiste As Long
