@@ -128,6 +128,25 @@ Public Class ConfiguracionTests
         End Using
     End Sub
 
+    ''' <summary>The seller's round over the sales counts today's sales sent from the mobile.</summary>
+    <Fact>
+    Public Sub VentasPorRecorrido_CuentaLasVentasEnviadasDeHoy()
+        Valor("INSERT INTO VENDEDOR (CODVENDEDOR, CODEMPRESA, NUMVENDEDOR, DESVENDEDOR) VALUES (9201, 1, 9201, 'MOVIL')")
+        Valor("INSERT INTO CLIENTES (CODCLIENTE, CODEMPRESA, NUMCLIENTE, APELLIDO) VALUES (9201, 1, '9201', 'RECORRIDO')")
+        Valor("INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODCLIENTE, CODVENDEDOR, NUMVENTA, FECHAVENTA, FECGRA, FECHAENVIO, GPS_LATITUD, TOTALEXENTA, TOTALGRAVADA, TOTALIVA, TOTALDESCUENTO) " &
+              "VALUES (9201, 1, 9201, 9201, 9201, CAST(GETDATE() AS DATE), DATEADD(MINUTE, -2, GETDATE()), GETDATE(), '-25.3', 0, 1000, 100, 0)")
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim f = CType(Sesion.Pulsar("RecorridoDelVendedorToolStripMenuItem2"), frmVentasPorRecorrido)
+            f.txtVendedor.Text = "9201"
+            f.txtCliente.Focus()
+            Application.DoEvents()
+            Assert.Equal("1", f.lblCantidad.Text)
+            Assert.Equal("1.100", f.lblTotal.Text)
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
     ''' <summary>The other items of the handler file open their screens; the listings run their query.</summary>
     <Theory>
     <InlineData("PorCantidadToolStripMenuItem4", "RankingTransferenciaCantidad")>
@@ -139,6 +158,10 @@ Public Class ConfiguracionTests
     <InlineData("CargarMódulosToolStripMenuItem", "ModuloSistema")>
     <InlineData("CargaToolStripMenuItem3", "RangoControlCargaOrdenesCompra")>
     <InlineData("ToolStripMenuItem12", "AcercaDe")>
+    <InlineData("PorcentajeDeInterésToolStripMenuItem", "PorcInteresCuota")>
+    <InlineData("PedidosPorEnvíoToolStripMenuItem", "frmPedidosPorEnvio")>
+    <InlineData("RecorridoDelVendedorToolStripMenuItem", "frmPedidosPorRecorrido")>
+    <InlineData("VentasPorEnvíoToolStripMenuItem", "frmVentasPorEnvio")>
     Public Sub ElMenu_AbreLaPantalla(ByVal item As String, ByVal pantalla As String)
         Using New Cultura("es-PY")
             Sesion.Abrir()

@@ -62,7 +62,7 @@ Partial Public Class frmPedidosPorEnvio
         sqlCantidad = sqlCantidad.Replace("@1", _desde).Replace("@2", _hasta)
         sqlTotal = sqlTotal.Replace("@1", _desde).Replace("@2", _hasta)
 
-        If lblVendedor.Tag <> "" Then
+        If lblVendedor.Tag & "" <> "" Then
             sqlCantidad = sqlCantidad.Replace("@3", "AND p.CODVENDEDOR = " & lblVendedor.Tag)
             sqlTotal = sqlTotal.Replace("@3", "AND p.CODVENDEDOR = " & lblVendedor.Tag)
         Else
@@ -72,7 +72,7 @@ Partial Public Class frmPedidosPorEnvio
             sqlTotal = sqlTotal.Replace("@3", "")
         End If
 
-        If lblCliente.Tag <> "" Then
+        If lblCliente.Tag & "" <> "" Then
             sqlCantidad = sqlCantidad.Replace("@4", "AND p.CODCLIENTE = " & lblCliente.Tag)
             sqlTotal = sqlTotal.Replace("@4", "AND p.CODCLIENTE = " & lblCliente.Tag)
         Else

@@ -91,7 +91,7 @@ Partial Public Class frmPedidosPorRecorrido
 
         ' The Tag holds CODVENDEDOR, the internal code, not the NUMVENDEDOR typed in the box. An
         ' empty Tag means no salesperson filter.
-        If lblVendedor.Tag <> "" Then
+        If lblVendedor.Tag & "" <> "" Then
             qVenta = qVenta.Replace("@3", "AND p.CODVENDEDOR = " & lblVendedor.Tag)
             qNotificacion = qNotificacion.Replace("@3", "AND p.CODVENDEDOR = " & lblVendedor.Tag)
             qImporteTotal = qImporteTotal.Replace("@3", "AND p.CODVENDEDOR = " & lblVendedor.Tag)
@@ -102,7 +102,7 @@ Partial Public Class frmPedidosPorRecorrido
         End If
 
         ' lblCliente.Tag holds CODCLIENTE. An empty Tag means no customer filter.
-        If lblCliente.Tag <> "" Then
+        If lblCliente.Tag & "" <> "" Then
             qVenta = qVenta.Replace("@4", "AND p.CODCLIENTE = " & lblCliente.Tag)
             qNotificacion = qNotificacion.Replace("@4", "AND p.CODCLIENTE = " & lblCliente.Tag)
             qImporteTotal = qImporteTotal.Replace("@4", "AND p.CODCLIENTE = " & lblCliente.Tag)

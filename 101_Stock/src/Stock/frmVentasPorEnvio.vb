@@ -89,7 +89,7 @@ Partial Public Class frmVentasPorEnvio
         qm = qm.Replace("@1", _desde).Replace("@2", _hasta)
 
         ' The Tag is concatenated as a bare value, so it must hold a numeric code or be empty.
-        If lblVendedor.Tag <> "" Then
+        If lblVendedor.Tag & "" <> "" Then
             qc = qc.Replace("@3", "AND p.CODVENDEDOR = " & lblVendedor.Tag)
             qm = qm.Replace("@3", "AND p.CODVENDEDOR = " & lblVendedor.Tag)
         Else
@@ -97,7 +97,7 @@ Partial Public Class frmVentasPorEnvio
             qm = qm.Replace("@3", "")
         End If
 
-        If lblCliente.Tag <> "" Then
+        If lblCliente.Tag & "" <> "" Then
             qc = qc.Replace("@4", "AND p.CODCLIENTE = " & lblCliente.Tag)
             qm = qm.Replace("@4", "AND p.CODCLIENTE = " & lblCliente.Tag)
         Else
