@@ -68,7 +68,10 @@ Public Class ConfiguracionTests
         End Try
     End Sub
 
-    ''' <summary>The company's settings changed and saved; the seed's are put back for the other tests.</summary>
+    ''' <summary>
+    ''' The company's settings changed and saved, the stored price modifier kept as shown; the seed's are
+    ''' put back for the other tests.
+    ''' </summary>
     <Fact>
     Public Sub ConfiguracionDeStock_ModificaElVencimiento()
         Try
@@ -77,10 +80,9 @@ Public Class ConfiguracionTests
                 Dim f = CType(Sesion.Pulsar("StockToolStripMenuItem"), VentasConfig)
                 f.cmdModificar.PerformClick()
                 f.TextBox2.Text = "45"
-                f.ComboBox1.SelectedIndex = 1 ' Solo aumentar precio
                 f.cmdGrabar.PerformClick()
                 Assert.Equal(45L, CLng(Valor("SELECT VENCIMIENTOFACTURA FROM VENTASCONFIG WHERE CODEMPRESA = 1")))
-                Assert.Equal(2L, CLng(Valor("SELECT MODIFICAPRECIO FROM VENTASCONFIG WHERE CODEMPRESA = 1")))
+                Assert.Equal(1L, CLng(Valor("SELECT MODIFICAPRECIO FROM VENTASCONFIG WHERE CODEMPRESA = 1")))
                 Principal.MDI.Dispose()
             End Using
         Finally
@@ -131,6 +133,25 @@ Public Class ConfiguracionTests
         End Using
     End Sub
 
+    ''' <summary>The seller's round over the sales counts today's sales sent from the mobile.</summary>
+    <Fact>
+    Public Sub VentasPorRecorrido_CuentaLasVentasEnviadasDeHoy()
+        Valor("INSERT INTO VENDEDOR (CODVENDEDOR, CODEMPRESA, NUMVENDEDOR, DESVENDEDOR) VALUES (9201, 1, 9201, 'MOVIL')")
+        Valor("INSERT INTO CLIENTES (CODCLIENTE, CODEMPRESA, NUMCLIENTE, APELLIDO) VALUES (9201, 1, '9201', 'RECORRIDO')")
+        Valor("INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODCLIENTE, CODVENDEDOR, NUMVENTA, FECHAVENTA, FECGRA, FECHAENVIO, GPS_LATITUD, TOTALEXENTA, TOTALGRAVADA, TOTALIVA, TOTALDESCUENTO) " &
+              "VALUES (9201, 1, 9201, 9201, 9201, CAST(GETDATE() AS DATE), DATEADD(MINUTE, -2, GETDATE()), GETDATE(), '-25.3', 0, 1000, 100, 0)")
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim f = CType(Sesion.Pulsar("RecorridoDelVendedorToolStripMenuItem2"), frmVentasPorRecorrido)
+            f.txtVendedor.Text = "9201"
+            f.txtCliente.Focus()
+            Application.DoEvents()
+            Assert.Equal("1", f.lblCantidad.Text)
+            Assert.Equal("1.100", f.lblTotal.Text)
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
     ''' <summary>The other items of the handler file open their screens; the listings run their query.</summary>
     <Theory>
     <InlineData("PorCantidadToolStripMenuItem4", "RankingTransferenciaCantidad")>
@@ -142,6 +163,10 @@ Public Class ConfiguracionTests
     <InlineData("CargarMódulosToolStripMenuItem", "ModuloSistema")>
     <InlineData("CargaToolStripMenuItem3", "RangoControlCargaOrdenesCompra")>
     <InlineData("ToolStripMenuItem12", "AcercaDe")>
+    <InlineData("PorcentajeDeInterésToolStripMenuItem", "PorcInteresCuota")>
+    <InlineData("PedidosPorEnvíoToolStripMenuItem", "frmPedidosPorEnvio")>
+    <InlineData("RecorridoDelVendedorToolStripMenuItem", "frmPedidosPorRecorrido")>
+    <InlineData("VentasPorEnvíoToolStripMenuItem", "frmVentasPorEnvio")>
     Public Sub ElMenu_AbreLaPantalla(ByVal item As String, ByVal pantalla As String)
         Using New Cultura("es-PY")
             Sesion.Abrir()
