@@ -234,7 +234,7 @@ Partial Public Class StockValorizado
         Label38.Text = "Moneda"
         Label39.Text = "Cotización"
         Label23.Text = "Desde Unidad"
-        Label25.Text = "Desde Unidad"
+        Label25.Text = "Hasta Unidad"
         Label27.Text = "Desde Cuenta"
         Label29.Text = "Hasta Cuenta"
         Label30.Text = "Desde Categoria"
