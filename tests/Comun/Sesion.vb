@@ -4,7 +4,7 @@ Imports Stock
 ''' For the job tests: the session as Main leaves it on the SQL Server stand-in (the seed's company 1, branch 1
 ''' and user ADMIN as the login sets them, the settings loaded, the modules verified so that the user has the
 ''' menu's rights), its main window, and a click on one of its menu items with the message boxes closed.
-''' Use it in a test class of &lt;Collection("SqlServer")&gt;; run the screens under Cultura("es-PY") as Main does.
+''' Use it in a test class of a collection of its own, with its own SqlServerFixture; run the screens under Cultura("es-PY") as Main does.
 ''' </summary>
 Public Module Sesion
 

@@ -6,7 +6,7 @@ Imports Xunit
 ''' The common dialogs that the sales and movement screens open: another user's authorization, the
 ''' quick new customer and the search.
 ''' </summary>
-<Collection("SqlServer")>
+<Collection("Configuracion")>
 Public Class DialogosTests
 
     Private ReadOnly servidor As SqlServerFixture
