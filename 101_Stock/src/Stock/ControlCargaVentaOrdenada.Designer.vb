@@ -298,15 +298,15 @@ Partial Class ControlCargaVentaOrdenada
         '
         Me.lblSucursal.Location = New System.Drawing.Point(12, 160)
         Me.lblSucursal.Name = "lblSucursal"
-        Me.lblSucursal.Size = New System.Drawing.Size(120, 22)
+        Me.lblSucursal.Size = New System.Drawing.Size(128, 22)
         Me.lblSucursal.TabIndex = 29
-        Me.lblSucursal.Text = "Desde / Hasta Sucursal"
+        Me.lblSucursal.Text = "Sucursal"
         '
         'lblFecha
         '
         Me.lblFecha.Location = New System.Drawing.Point(12, 216)
         Me.lblFecha.Name = "lblFecha"
-        Me.lblFecha.Size = New System.Drawing.Size(120, 22)
+        Me.lblFecha.Size = New System.Drawing.Size(128, 22)
         Me.lblFecha.TabIndex = 30
         Me.lblFecha.Text = "Desde / Hasta Fecha"
         '
