@@ -76,7 +76,7 @@ Partial Public Class frmVentasPorEnvio
                                     "order by VENDEDOR, p.fecgra"
     Private intOpcion As Integer
     Private Sub ActualizarInformacion()
-        Dim qc As String = "select COUNT(FECHAVENTA) as Cantidad from presupuestoventas p join VENDEDOR v on v.CODVENDEDOR = p.CODVENDEDOR " & _
+        Dim qc As String = "select COUNT(FECHAVENTA) as Cantidad from VENTAS p join VENDEDOR v on v.CODVENDEDOR = p.CODVENDEDOR " & _
                                    "where GPS_LATITUD is not null and FECHAENVIO is not null " & _
                                    "AND FECHAENVIO BETWEEN CAST('@1' AS DATETIME) AND CAST('@2' AS DATETIME) @3 @4 " & _
                                    "group by FECHAVENTA "
