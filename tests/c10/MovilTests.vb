@@ -106,6 +106,23 @@ Public Class MovilTests
         End Try
     End Sub
 
+    ''' <summary>Stock > Módulos > Cargar Módulos: a new module is saved with its system and medium.</summary>
+    <Fact>
+    Public Sub CargarModulos_GrabaUnModuloNuevo()
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim f = CType(Sesion.Pulsar("CargarMódulosToolStripMenuItem"), ModuloSistema)
+            f.cmdNuevo.PerformClick()
+            f.TextBox2.Text = "Modulo de Prueba C10"
+            f.ComboBox1.SelectedItem = "CAJA"
+            f.RadioButton2.Checked = True
+            f.cmdGrabar.PerformClick()
+            Assert.Equal("CAJA", Valor("SELECT RTRIM(SISTEMA) FROM MODULOSISTEMAS WHERE DESCRIPCION = 'Modulo de Prueba C10'"))
+            Assert.Equal(2, CInt(Valor("SELECT MEDIO FROM MODULOSISTEMAS WHERE DESCRIPCION = 'Modulo de Prueba C10'")))
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Contenido_AbreLaPantallaMadre()
         Using New Cultura("es-PY")
