@@ -3,7 +3,7 @@ Imports Stock
 Imports Xunit
 
 ''' <summary>
-''' The purchase screen of Movimientos > Compra on the SQL Server stand-in, created as its menu
+''' The purchase screens of Movimientos > Compra (and the import purchase that Devolución de Compra opens) on the SQL Server stand-in, created as its menu
 ''' handler creates it and driven through its own buttons and fields; what it stored read back.
 ''' </summary>
 <CollectionDefinition("Compras")>
@@ -89,22 +89,23 @@ Public Class CompraTests
     End Sub
 
     ''' <summary>Nuevo, the header, one line of 5 at 1.100 (10% VAT included), on cash or in cuotas instalments; Grabar.</summary>
-    Private Sub Comprar(ByVal f As CompraCOPIAconretencion, ByVal numero As String, ByVal cuotas As Integer)
-        f.cmdNuevo.PerformClick()
-        Escribir(f.TextBox2, "1")
-        Escribir(f.TextBox3, "FC")
-        Escribir(f.TextBox4, numero)
-        Escribir(f.TextBox7, "1")
-        Escribir(f.TextBox11, "1")
-        Escribir(f.TextBox12, "1")
+    Private Sub Comprar(ByVal f As Form, ByVal numero As String, ByVal cuotas As Integer)
+        Dim c = Function(nombre As String) f.Controls.Find(nombre, True).Single()
+        CType(c("cmdNuevo"), Button).PerformClick()
+        Escribir(c("TextBox2"), "1")
+        Escribir(c("TextBox3"), "FC")
+        Escribir(c("TextBox4"), numero)
+        Escribir(c("TextBox7"), "1")
+        Escribir(c("TextBox11"), "1")
+        Escribir(c("TextBox12"), "1")
         If cuotas > 0 Then
-            f.RadioButton2.Checked = True
-            f.NumericUpDown1.Value = cuotas
+            CType(c("RadioButton2"), RadioButton).Checked = True
+            CType(c("NumericUpDown1"), NumericUpDown).Value = cuotas
         End If
-        Escribir(f.TextBox9, "9100")
-        Escribir(f.TxtMoneda3, "5")
-        Evento(f.Volcar1, "OnClick")
-        f.cmdGrabar.PerformClick()
+        Escribir(c("TextBox9"), "9100")
+        Escribir(c("TxtMoneda3"), "5")
+        Evento(c("Volcar1"), "OnClick")
+        CType(c("cmdGrabar"), Button).PerformClick()
     End Sub
 
     <Fact>
@@ -165,6 +166,24 @@ Public Class CompraTests
         Assert.Equal(3L, CLng(Ejecutar("SELECT COUNT(*) FROM FACTURAPAGAR WHERE CODCOMPRA = " & codigo)))
         Assert.Equal(1834D, CDec(Ejecutar("SELECT IMPORTECUOTA FROM FACTURAPAGAR WHERE NUMEROCUOTA = 3 AND CODCOMPRA = " & codigo)))
         Assert.Equal(5500D, CDec(Ejecutar("SELECT SUM(IMPORTECUOTA) FROM FACTURAPAGAR WHERE CODCOMPRA = " & codigo)))
+    End Sub
+
+    ''' <summary>The import purchase, as Movimientos > Devolución de Compra creates it, saves the invoice as an import and adds to the stock.</summary>
+    <Fact>
+    Public Sub CompraImportacion_GrabaLaFacturaComoImportacion_YSumaLaCantidadAlStock()
+        Dim antes As Decimal = Stock()
+        Using New Cultura("es-PY")
+            Dim f As New CompraImportacion
+            Cerrando(Sub()
+                         f.Show()
+                         Application.DoEvents()
+                         Comprar(f, "001-001-0000004", 0)
+                         f.Close()
+                     End Sub)
+        End Using
+        Assert.Equal(1L, CLng(Ejecutar("SELECT IMPORTACION FROM COMPRAS WHERE NUMCOMPRA = '001-001-0000004'")))
+        Assert.Equal(5500D, CDec(Ejecutar("SELECT TOTALCOMPRA FROM COMPRAS WHERE NUMCOMPRA = '001-001-0000004'")))
+        Assert.Equal(antes + 5, Stock())
     End Sub
 
 End Class
