@@ -525,6 +525,26 @@ Partial Public Class CompraCOPIAconretencion
         Mover(Integer.MaxValue)
     End Sub
 
+    ''' <summary>A purchase looked up by its number in the F9 list.</summary>
+    Private Sub cmdBuscar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdBuscar.Click
+        Buscar_Tabla("COMPRAS", "NUMCOMPRA", "CODCOMPRA", "NUMCOMPRA", "Buscar Compra", "", "", "", "", "", "", "", "", "", "", "", "")
+        If Campo_clave_tablas <> 0 Then Mostrar(Campo_clave_tablas)
+    End Sub
+
+    ''' <summary>Enter moves to the next field, as Tab does; on the cost of a line it adds the line.</summary>
+    Private Sub Campos_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TextBox8.KeyPress, TextBox2.KeyPress, TextBox3.KeyPress, TextBox4.KeyPress,
+            TextBox6.KeyPress, TxtMoneda1.KeyPress, TxtMoneda2.KeyPress, TextBox7.KeyPress, TextBox11.KeyPress, TextBox12.KeyPress, TextBox23.KeyPress, TextBox9.KeyPress,
+            TxtMoneda3.KeyPress, TxtMoneda4.KeyPress
+        If e.KeyChar <> ChrW(Keys.Enter) Then Exit Sub
+        e.Handled = True
+        If sender Is TxtMoneda4 Then
+            TxtMoneda4.TextoSQL(TxtMoneda4.Text)
+            AgregarDetalle()
+        Else
+            SelectNextControl(CType(sender, Control), True, True, True, True)
+        End If
+    End Sub
+
     Private Sub Volcar1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Volcar1.Click, Volcar2.Click
         AgregarDetalle()
     End Sub

@@ -2,8 +2,8 @@ Namespace Stock
 ''' <summary>
 ''' The main part of the import purchase screen (Movimientos > Devolución de Compra opens it),
 ''' beside its payment and import-costing parts, as the purchase screen (CompraCOPIAconretencion):
-''' the header (TextBox8 branch, TextBox2 supplier, TextBox3 voucher, TextBox4 number, Fecha1 date, TextBox6 currency with its rates in TxtMoneda1/2,
-''' TextBox7 person in charge, TextBox11 expense type, TextBox12 cost centre, TextBox23 payment
+''' the header (TextBox8 branch, TextBox2 supplier, TextBox3 voucher, TextBox4 number, Fecha1
+''' date, TextBox6 currency with its rates in TxtMoneda1/2, TextBox7 person in charge, TextBox11 expense type, TextBox12 cost centre, TextBox23 payment
 ''' order), the lines in detCompra (TextBox9 product, TextBox10 description, TxtMoneda3 quantity,
 ''' TxtMoneda4 cost, TxtMoneda5/6 exempt and taxed amount; the hidden TxtMoneda17 VAT rate,
 ''' TxtMoneda20 VAT coefficient, TxtMoneda25 average cost, TxtMoneda27 stock, TxtMoneda28 the
@@ -528,6 +528,26 @@ Partial Public Class CompraImportacion
 
     Private Sub cmdUltimo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUltimo.Click
         Mover(Integer.MaxValue)
+    End Sub
+
+    ''' <summary>A purchase looked up by its number in the F9 list.</summary>
+    Private Sub cmdBuscar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdBuscar.Click
+        Buscar_Tabla("COMPRAS", "NUMCOMPRA", "CODCOMPRA", "NUMCOMPRA", "Buscar Compra", "", "", "", "", "", "", "", "", "", "", "", "")
+        If Campo_clave_tablas <> 0 Then Mostrar(Campo_clave_tablas)
+    End Sub
+
+    ''' <summary>Enter moves to the next field, as Tab does; on the cost of a line it adds the line.</summary>
+    Private Sub Campos_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TextBox8.KeyPress, TextBox2.KeyPress, TextBox3.KeyPress, TextBox4.KeyPress,
+            TextBox6.KeyPress, TxtMoneda1.KeyPress, TxtMoneda2.KeyPress, TextBox7.KeyPress, TextBox11.KeyPress, TextBox12.KeyPress, TextBox23.KeyPress, TextBox9.KeyPress,
+            TxtMoneda3.KeyPress, TxtMoneda4.KeyPress
+        If e.KeyChar <> ChrW(Keys.Enter) Then Exit Sub
+        e.Handled = True
+        If sender Is TxtMoneda4 Then
+            TxtMoneda4.TextoSQL(TxtMoneda4.Text)
+            AgregarDetalle()
+        Else
+            SelectNextControl(CType(sender, Control), True, True, True, True)
+        End If
     End Sub
 
     Private Sub Volcar1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Volcar1.Click, Volcar2.Click
