@@ -279,7 +279,14 @@ Partial Public Class Funcion
             Dim cmd As New SqlCommand(consulta, conn)
             If valor IsNot Nothing Then cmd.Parameters.AddWithValue("@VALOR", valor)
             If empresa IsNot Nothing Then cmd.Parameters.AddWithValue("@EMPRESA", empresa)
-            Return cmd.ExecuteScalar()
+            ' A caller that puts another column before it (RTRIM('') AS NADA, ...) gets the one named DESCRIPCION.
+            Using dr = cmd.ExecuteReader()
+                If Not dr.Read() Then Return Nothing
+                For c As Integer = 0 To dr.FieldCount - 1
+                    If dr.GetName(c) = "DESCRIPCION" Then Return dr.GetValue(c)
+                Next
+                Return dr.GetValue(0)
+            End Using
         Finally
             aux.Cerrar(conn)
         End Try

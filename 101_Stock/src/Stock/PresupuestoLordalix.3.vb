@@ -46,8 +46,8 @@ Partial Public Class PresupuestoLordalix
             TextBox12.DataBindings.Add(New Binding("Text", dsIva, "Table.CODIVA"))
             dtIva = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text), Principal.EmpCodigo)
 
-            TxtMoneda22.DataBindings.Add(New Binding("Text", dtIva, "Table.PORCENTAJEIVA"))
-            TxtMoneda23.DataBindings.Add(New Binding("Text", dtIva, "Table.COHEFICIENTE"))
+            TxtMoneda22.DataBindings.Add(New Binding("Text", dtIva, "PORCENTAJEIVA"))
+            TxtMoneda23.DataBindings.Add(New Binding("Text", dtIva, "COHEFICIENTE"))
 
             TxtMoneda22.DataBindings.Clear()
             TxtMoneda23.DataBindings.Clear()
