@@ -166,4 +166,15 @@ Public Class VentasTests
                                           "INNER JOIN PRESUPUESTOVENTAS P ON P.CODPRESUPUESTO = D.CODPRESUPUESTO WHERE P.CODCOMPROBANTE = 73 AND D.CODPRODUCTO = 73")))
     End Sub
 
+    <Fact>
+    Public Sub DevolucionDeCompra_Nuevo_PreparaLaSucursalLaMonedaYSuCotizacionDelDia()
+        Monedas()
+        Principal.UsuDescripcion = "ADMIN"
+        Dim visto As String = Nothing
+        Using pantalla As New DevolucionCompra
+            Mostrar(pantalla, Sub() visto = $"{pantalla.TextBox11.Text}|{pantalla.TextBox11.Tag}|{pantalla.TextBox6.Text}|{pantalla.TextBox6.Tag}|{pantalla.TxtMoneda1.TxtMonedaBase}|{pantalla.Label7.Text}")
+        End Using
+        Assert.Equal("1|1|GS|1|1|ADMIN", visto)
+    End Sub
+
 End Class
