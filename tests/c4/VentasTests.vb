@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports Stock
 Imports Xunit
 
-<CollectionDefinition("Ventas")>
+<CollectionDefinition("Ventas", DisableParallelization:=True)>
 Public Class VentasCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
