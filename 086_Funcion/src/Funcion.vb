@@ -280,10 +280,13 @@ Partial Public Class Funcion
             Dim cmd As New SqlCommand(consulta, conn)
             If valor IsNot Nothing Then cmd.Parameters.AddWithValue("@VALOR", valor)
             If empresa IsNot Nothing Then cmd.Parameters.AddWithValue("@EMPRESA", empresa)
-            If columna Is Nothing Then Return cmd.ExecuteScalar()
-            Using dr As SqlDataReader = cmd.ExecuteReader()
+            ' A caller that puts another column before it (RTRIM('') AS NADA, ...) gets the one named DESCRIPCION (or the column asked for).
+            Using dr = cmd.ExecuteReader()
                 If Not dr.Read() Then Return Nothing
-                Return dr(columna)
+                For c As Integer = 0 To dr.FieldCount - 1
+                    If dr.GetName(c) = If(columna, "DESCRIPCION") Then Return dr.GetValue(c)
+                Next
+                Return dr.GetValue(0)
             End Using
         Finally
             aux.Cerrar(conn)
