@@ -14,15 +14,13 @@ Public Module Sesion
     ''' <summary>Opens the session and shows a new main window (Principal.MDI).</summary>
     Public Function Abrir() As MDIStock2
         If Principal.MDI IsNot Nothing Then Principal.MDI.Dispose()
-        ' Principal's configuration reader connects once per program: made again, it reads this collection's stand-in.
-        GetType(Principal).GetField("objConfiguracion", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, New SentConfiguracion.Configuracion)
         Principal.NumSistemas = "2"
         Principal.Entrar = 1
         Principal.EmpCodigo = 1 : Principal.EmpDescripcion = "EMPRESA"
         Principal.SucCodigo = 1 : Principal.SucDescripcion = "CASA CENTRAL" : Principal.SucCodigoPertenece = "1"
         Principal.UsuCodigo = 1 : Principal.UsuDescripcion = "ADMIN" : Principal.UsuNivel = 1 : Principal.UsuPassword = "admin"
         Principal.ConfiguracionFactura()
-        Principal.CargarConfiguraciones()
+        CargarConfiguraciones()
         Principal.ConfiguracionVenta()
         Principal.ParametrosContables()
         Principal.funcion = New Funcion.Funcion
@@ -32,6 +30,15 @@ Public Module Sesion
         Cerrando(Sub() Principal.MDI.Show(), Nothing)
         Return Principal.MDI
     End Function
+
+    ''' <summary>
+    ''' Principal.CargarConfiguraciones on this collection's stand-in: Principal's configuration reader, which
+    ''' connects once per program, is made again first.
+    ''' </summary>
+    Public Sub CargarConfiguraciones()
+        GetType(Principal).GetField("objConfiguracion", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, New SentConfiguracion.Configuracion)
+        Principal.CargarConfiguraciones()
+    End Sub
 
     ''' <summary>
     ''' Clicks the main window's menu item of that name and returns the form it opened: the new MDI child, or

@@ -24,7 +24,7 @@ Public Class MovimientosTests
         Principal.funcion = New Funcion.Funcion
         Principal.informe = New SentInformes.Informes With {.empCodigo = 1, .empDescripcion = "EMPRESA"}
         Principal.ConfiguracionFactura()
-        Principal.CargarConfiguraciones()
+        Sesion.CargarConfiguraciones()
         Datos()
     End Sub
 

@@ -27,7 +27,7 @@ Public Class VentasTests
         Principal.UsuCodigo = 1 : Principal.NumSistemas = "2"
         Principal.funcion = New Funcion.Funcion
         Principal.informe = New SentInformes.Informes With {.empCodigo = 1, .empDescripcion = "EMPRESA"}
-        Principal.CargarConfiguraciones()
+        Sesion.CargarConfiguraciones()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
