@@ -722,7 +722,7 @@ Partial Public Class ProductoStockEnFaltaImpresion2
         reporte = New Reportes.StockEnFalta
         ' Of the flags computed above, only rubro and marca (0 or 1) are passed on, together with
         ' condicion and the text of cbxReposicion.
-        reporte.SetDataSource(informe.InfStockEnFaltaConFiltro(Fecha1.FechaCadena, TextBox1.Text, TextBox2.Text, TextBox7.Text, TextBox8.Text, TextBox9.Text, TextBox10.Text, Label13.Text, Label14.Text, Label19.Text, Label20.Text, Label35.Text, Label36.Text, Label21.Text, Label22.Text, PRODUCTO1, PRODUCTO2, PRODUCTO3, condicion, rubro, marca, cbxReposicion.Text))
+        reporte.SetDataSource(informe.InfStockMinimo(Fecha1.FechaCadena, TextBox1.Text, TextBox2.Text, TextBox7.Text, TextBox8.Text, TextBox9.Text, TextBox10.Text, Label13.Text, Label14.Text, Label19.Text, Label20.Text, Label35.Text, Label36.Text, Label21.Text, Label22.Text, PRODUCTO1, PRODUCTO2, PRODUCTO3, condicion, rubro, marca, cbxReposicion.Text))
         ' This hides the group tree panel in the viewer.
         Ver.MyCrystalReportViewer1.DisplayGroupTree = False
         Ver.MyCrystalReportViewer1.ReportSource = reporte

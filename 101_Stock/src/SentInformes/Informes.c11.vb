@@ -1,0 +1,81 @@
+Imports System.Data.SqlClient
+
+Namespace SentInformes
+''' <summary>
+''' The reports of the Stock menu's supplier statistics and price variation: the rows for the
+''' company of the session, filtered by the condition that each screen builds from its ranges
+''' (SQL fragments that begin with AND, on the aliases named in each query). The screen's texts
+''' are the report's header columns.
+''' </summary>
+Partial Public Class Informes
+
+    ''' <summary>
+    ''' Variación de Precio: the products of the range (codes desde/hasta, empty for all) bought in
+    ''' the dates at more than one unit cost, with their lowest, highest and last cost.
+    ''' </summary>
+    Public Function infProductosVariacionPrecio(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desdeProducto As String, ByVal hastaProducto As String) As DataSet
+        Dim condicion As String = ""
+        If desdeProducto.Trim <> "" Then condicion &= "AND P.CODIGOBARRA >= @DESDEPRODUCTO "
+        If hastaProducto.Trim <> "" Then condicion &= "AND P.CODIGOBARRA <= @HASTAPRODUCTO "
+        Return LlenarInforme("ProductosVariacionPrecio", "SELECT RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, " &
+            "MIN(D.COSTOUNITARIO) AS COSTOMINIMO, MAX(D.COSTOUNITARIO) AS COSTOMAXIMO, ISNULL(P.ULTIMOCOSTO, 0) AS ULTIMOCOSTO, " &
+            "@FECHADESDE AS FECHADESDE, @FECHAHASTA AS FECHAHASTA, @EMPRESADES AS EMPRESA " &
+            "FROM COMPRAS C INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "WHERE C.CODEMPRESA = @EMPRESA AND C.FECHACOMPRA >= CAST(@FECHADESDE AS DATETIME) AND C.FECHACOMPRA < DATEADD(DAY, 1, CAST(@FECHAHASTA AS DATETIME)) " & condicion &
+            "GROUP BY P.CODIGOBARRA, P.DESPRODUCTO, P.ULTIMOCOSTO HAVING MIN(D.COSTOUNITARIO) <> MAX(D.COSTOUNITARIO) ORDER BY CODIGO",
+            "@FECHADESDE", fechaDesde, "@FECHAHASTA", fechaHasta, "@DESDEPRODUCTO", desdeProducto.Trim, "@HASTAPRODUCTO", hastaProducto.Trim, "@EMPRESADES", empDescripcion)
+    End Function
+
+    ''' <summary>
+    ''' Estadístico de Compras por Proveedor: the purchases (dates in condicion) summed by supplier and
+    ''' product (condicion on PR, P, F, L, R, CT, SCT, MC and S), by quantity (c = 0) or amount
+    ''' (c = 1), the largest first when o is 1, else by supplier and product; p = 1 keeps only
+    ''' numeric codes (already in condicion).
+    ''' </summary>
+    Public Function infEstadisticoComprasProveedor(ByVal desProductoDesde As String, ByVal desProductoHasta As String, ByVal producto1 As String, ByVal desFamiliaDesde As String, ByVal desFamiliaHasta As String,
+                                                   ByVal producto2 As String, ByVal desLineaDesde As String, ByVal desLineaHasta As String, ByVal producto3 As String, ByVal desRubroDesde As String,
+                                                   ByVal desRubroHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desCategoriaDesde As String, ByVal desCategoriaHasta As String,
+                                                   ByVal desSubCategoriaDesde As String, ByVal desSubCategoriaHasta As String, ByVal desMarcaDesde As String, ByVal desMarcaHasta As String,
+                                                   ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMoneda As String, ByVal moneda As String, ByVal decimales As Integer,
+                                                   ByVal condicion As String, ByVal p As Byte, ByVal c As Byte, ByVal o As Byte, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String) As DataSet
+        Return Estadistico("EstadisticoComprasProveedor", "D.CANTIDADCOMPRA", "D.CANTIDADCOMPRA * D.COSTOUNITARIO",
+            "FROM COMPRAS C INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = C.CODPROVEEDOR INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
+            "WHERE C.CODEMPRESA = @EMPRESA ",
+            condicion, c, o, fechaDesde, fechaHasta, desMoneda, desProveedorDesde, desProveedorHasta, desSucursalDesde, desSucursalHasta)
+    End Function
+
+    ''' <summary>
+    ''' Estadístico de Ventas por Proveedor: the sales of the dates summed by the product's supplier
+    ''' and the product, as the purchases' statistic: tipoResultado 0 quantity, else amount;
+    ''' tipoOrden 1 the largest first.
+    ''' </summary>
+    Public Function infEstadisticoVentasProveedor(ByVal desProductoDesde As String, ByVal desProductoHasta As String, ByVal producto1 As String, ByVal desFamiliaDesde As String, ByVal desFamiliaHasta As String,
+                                                  ByVal producto2 As String, ByVal desLineaDesde As String, ByVal desLineaHasta As String, ByVal producto3 As String, ByVal desRubroDesde As String,
+                                                  ByVal desRubroHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desCategoriaDesde As String, ByVal desCategoriaHasta As String,
+                                                  ByVal desSubCategoriaDesde As String, ByVal desSubCategoriaHasta As String, ByVal desMarcaDesde As String, ByVal desMarcaHasta As String,
+                                                  ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMoneda As String, ByVal moneda As String, ByVal decimales As Integer,
+                                                  ByVal condicion As String, ByVal tipoResultado As Byte, ByVal tipoOrden As Byte, ByVal tipoImporte As Byte, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String) As DataSet
+        Return Estadistico("EstadisticoVentasProveedor", "D.CANTIDADVENTA", "D.CANTIDADVENTA * D.PRECIOVENTABRUTO",
+            "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = P.CODPROVEEDOR INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "LEFT JOIN UNIDADMEDIDA U ON U.CODMEDIDA = P.CODMEDIDA " &
+            "WHERE V.CODEMPRESA = @EMPRESA ",
+            condicion, tipoResultado, tipoOrden, fechaDesde, fechaHasta, desMoneda, desProveedorDesde, desProveedorHasta, desSucursalDesde, desSucursalHasta)
+    End Function
+
+    Private Function Estadistico(ByVal tabla As String, ByVal cantidad As String, ByVal importe As String, ByVal desde As String, ByVal condicion As String,
+                                 ByVal resultado As Byte, ByVal mayores As Byte, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMoneda As String,
+                                 ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String) As DataSet
+        Dim valor As String = If(resultado = 0, "SUM(" & cantidad & ")", "SUM(" & importe & ")")
+        Return LlenarInforme(tabla, "SELECT PR.NUMPROVEEDOR, RTRIM(ISNULL(PR.NOMBRE, '')) + ' ' + RTRIM(ISNULL(PR.APELLIDO, '')) AS PROVEEDOR, " &
+            "RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, SUM(" & cantidad & ") AS CANTIDAD, SUM(" & importe & ") AS IMPORTE, " & valor & " AS VALOR, " &
+            "@FECHADESDE AS FECHADESDE, @FECHAHASTA AS FECHAHASTA, @MONEDA AS MONEDA, @DESDEPROVEEDOR AS DESDEPROVEEDOR, @HASTAPROVEEDOR AS HASTAPROVEEDOR, " &
+            "@DESDESUCURSAL AS DESDESUCURSAL, @HASTASUCURSAL AS HASTASUCURSAL, @EMPRESADES AS EMPRESA " & desde &
+            "AND P.CODEMPRESA = @EMPRESA " & condicion &
+            "GROUP BY PR.NUMPROVEEDOR, PR.NOMBRE, PR.APELLIDO, P.CODIGOBARRA, P.DESPRODUCTO ORDER BY " & If(mayores = 1, "VALOR DESC", "PR.NUMPROVEEDOR, CODIGO"),
+            "@FECHADESDE", fechaDesde, "@FECHAHASTA", fechaHasta, "@MONEDA", desMoneda, "@DESDEPROVEEDOR", desProveedorDesde, "@HASTAPROVEEDOR", desProveedorHasta,
+            "@DESDESUCURSAL", desSucursalDesde, "@HASTASUCURSAL", desSucursalHasta, "@EMPRESADES", empDescripcion)
+    End Function
+End Class
+End Namespace
