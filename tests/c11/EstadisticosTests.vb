@@ -4,7 +4,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The report screens of MDIStock2.13 (Compras/Ventas por Proveedor, Variación de Precio, Producto
-''' en Falta), opened as their menu handlers open them: Mostrar shows the report in the viewer
+''' en Falta, Stock Valorizado por Compras), opened as their menu handlers open them: Mostrar shows the report in the viewer
 ''' with the rows of the day's documents (two purchases of one product at two costs and a sale of it).
 ''' </summary>
 <CollectionDefinition("c11")>
@@ -85,6 +85,9 @@ Public Class EstadisticosTests
             Dim falta = Mostrar(New ProductoStockEnFaltaImpresion2)
             Assert.Contains(falta, Function(f) f.Contains("97001"))
             Assert.DoesNotContain(falta, Function(f) f.Contains("97002"))
+            ' Stock Valorizado por Compras: the stock of the products bought, at its cost.
+            Dim valorizado = Mostrar(New StockValorizadoCompras)
+            Assert.Contains(valorizado, Function(f) f.Contains("|97001|") AndAlso f.Contains("|PRODUCTO C11|"))
             Principal.MDI.Dispose()
         End Using
     End Sub

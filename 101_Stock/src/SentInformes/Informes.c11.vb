@@ -64,6 +64,43 @@ Partial Public Class Informes
             condicion, tipoResultado, tipoOrden, fechaDesde, fechaHasta, desMoneda, desProveedorDesde, desProveedorHasta, desSucursalDesde, desSucursalHasta)
     End Function
 
+    ''' <summary>
+    ''' Stock Valorizado por Compras: the stock of each branch (condicion on P, F, L, R, CP, SC, MC, UM
+    ''' and PL, condicionSucursal on S) of the products bought in the purchase dates (either end may be
+    ''' empty), valued at their last or average cost (tipoCosto) to the currency's decimals; stockCero
+    ''' keeps the products with no stock, resumen sums by branch. The texts are the report's header.
+    ''' </summary>
+    Public Function InfStockValorizadoConOpcionesPorCompra(ByVal fecha As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String, ByVal desFamiliaDesde As String,
+                                                           ByVal desFamiliaHasta As String, ByVal desLineaDesde As String, ByVal desLineaHasta As String, ByVal desRubroDesde As String,
+                                                           ByVal desRubroHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desCategoriaDesde As String,
+                                                           ByVal desCategoriaHasta As String, ByVal desSubCategoriaDesde As String, ByVal desSubCategoriaHasta As String, ByVal desMarcaDesde As String,
+                                                           ByVal desMarcaHasta As String, ByVal desCuentaDesde As String, ByVal desCuentaHasta As String, ByVal desMedidaDesde As String,
+                                                           ByVal desMedidaHasta As String, ByVal desMoneda As String, ByVal titulo As Byte, ByVal moneda As Object, ByVal decimales As Integer,
+                                                           ByVal stockCero As Boolean, ByVal tipo As Byte, ByVal producto1 As String, ByVal producto2 As String, ByVal producto3 As String,
+                                                           ByVal condicion As String, ByVal condicionSucursal As String, ByVal orden As String, ByVal resumen As Boolean, ByVal conCosto As Boolean,
+                                                           ByVal monedaCosto As Byte, ByVal asc As Byte, ByVal codPollito As Object, ByVal codPollo As Object,
+                                                           ByVal compraDesde As String, ByVal compraHasta As String, ByVal tipoCosto As String) As DataSet
+        Dim compras As String = "SELECT 1 FROM COMPRAS C INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA WHERE D.CODPRODUCTO = P.CODPRODUCTO AND C.CODEMPRESA = @EMPRESA"
+        If compraDesde <> "" Then compras &= " AND C.FECHACOMPRA >= CAST(@COMPRADESDE AS DATETIME)"
+        If compraHasta <> "" Then compras &= " AND C.FECHACOMPRA < DATEADD(DAY, 1, CAST(@COMPRAHASTA AS DATETIME))"
+        Dim costo As String = "ROUND(ISNULL(P." & If(tipoCosto = "COSTOPP", "COSTOPP", "ULTIMOCOSTO") & ", 0), @DECIMALES)"
+        Dim desde As String = "FROM PRODUCTOSUCURSAL PS INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = PS.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PS.CODSUCURSAL " &
+            "LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
+            "LEFT JOIN CATEGORIAPRODUCTO CP ON CP.CODCATEGORIA = P.CODCATEGORIA LEFT JOIN SUBCATEGORIAPRODUCTO SC ON SC.CODSUBCATEGORIA = P.CODSUBCATEGORIA " &
+            "LEFT JOIN MARCA MC ON MC.CODMARCA = P.CODMARCA LEFT JOIN UNIDADMEDIDA UM ON UM.CODMEDIDA = P.CODMEDIDA LEFT JOIN PLANCUENTAS PL ON PL.CODPLANCUENTA = P.CUENTAMERCADERIA " &
+            "WHERE P.CODEMPRESA = @EMPRESA AND EXISTS (" & compras & ") " & If(stockCero, "", "AND ISNULL(PS.CANTIDAD, 0) <> 0 ") & condicion & condicionSucursal
+        Dim consulta As String
+        If resumen Then
+            consulta = "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, SUM(ISNULL(PS.CANTIDAD, 0)) AS EXISTENCIA, SUM(ISNULL(PS.CANTIDAD, 0) * " & costo & ") AS TOTAL " &
+                desde & " GROUP BY S.NUMSUCURSAL, S.DESSUCURSAL ORDER BY S.NUMSUCURSAL"
+        Else
+            consulta = "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RIGHT(REPLICATE('0', 20) + RTRIM(P.CODIGOBARRA), 20) AS CODIGOBARRAORDEN, " &
+                "RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, ISNULL(RTRIM(PL.DESPLANCUENTA), '') AS CUENTA, ISNULL(PS.CANTIDAD, 0) AS EXISTENCIA, " & costo & " AS COSTO, " &
+                "ISNULL(PS.CANTIDAD, 0) * " & costo & " AS TOTAL " & desde & Ordenado("S.NUMSUCURSAL", orden)
+        End If
+        Return LlenarInforme("StockValorizado", consulta, "@DECIMALES", decimales, "@COMPRADESDE", compraDesde, "@COMPRAHASTA", compraHasta)
+    End Function
+
     Private Function Estadistico(ByVal tabla As String, ByVal cantidad As String, ByVal importe As String, ByVal desde As String, ByVal condicion As String,
                                  ByVal resultado As Byte, ByVal mayores As Byte, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMoneda As String,
                                  ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String) As DataSet
