@@ -4,7 +4,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The report screens of MDIStock2.13 (Compras/Ventas por Proveedor, Variación de Precio, Producto
-''' en Falta, Stock Valorizado por Compras), opened as their menu handlers open them: Mostrar shows the report in the viewer
+''' en Falta, Stock Valorizado por Compras, Control de Carga de Remisión), opened as their menu handlers open them: Mostrar shows the report in the viewer
 ''' with the rows of the day's documents (two purchases of one product at two costs and a sale of it).
 ''' </summary>
 <CollectionDefinition("c11")>
@@ -29,7 +29,7 @@ Public Class EstadisticosTests
                 "INSERT INTO COMPRAS (CODCOMPRA, CODEMPRESA, CODSUCURSAL, CODPROVEEDOR, CODMONEDA, NUMCOMPRA, FECHACOMPRA, COTIZACION1, MODALIDADPAGO, FECGRA) " &
                 "VALUES (97, 1, 1, 97, 1, 'C97', @HOY, 1, 0, GETDATE()) " &
                 "INSERT INTO COMPRASDETALLE (CODCOMPRA, LINEANUMERO, CODPRODUCTO, CANTIDADCOMPRA, COSTOUNITARIO) VALUES (97, 1, 97001, 4, 100), (97, 2, 97001, 6, 130), (97, 3, 97002, 1, 50) " &
-                "INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODSUCURSAL, CODMONEDA, NUMVENTA, FECHAVENTA, COTIZACION1) VALUES (97, 1, 1, 1, 'V97', @HOY, 1) " &
+                "INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODSUCURSAL, CODMONEDA, NUMVENTA, FECHAVENTA, FECHAENTREGA, MODALIDADPAGO, TIPOPRECIO, COTIZACION1) VALUES (97, 1, 1, 1, 'V97', @HOY, @HOY, 1, 1, 1) " &
                 "INSERT INTO VENTASDETALLE (CODVENTA, LINEANUMERO, CODPRODUCTO, CANTIDADVENTA, PRECIOVENTABRUTO) VALUES (97, 1, 97001, 3, 200) END", cnn)
             cmd.Parameters.AddWithValue("@HOY", Today)
             cmd.ExecuteNonQuery()
@@ -88,6 +88,9 @@ Public Class EstadisticosTests
             ' Stock Valorizado por Compras: the stock of the products bought, at its cost.
             Dim valorizado = Mostrar(New StockValorizadoCompras)
             Assert.Contains(valorizado, Function(f) f.Contains("|97001|") AndAlso f.Contains("|PRODUCTO C11|"))
+            ' Control de Carga de Remisión: the lines of the sale to deliver today.
+            Dim remision = Mostrar(New ControlEnvioRemisión)
+            Assert.Contains(remision, Function(f) f.Contains("|V97|") AndAlso f.Contains("|97001|"))
             Principal.MDI.Dispose()
         End Using
     End Sub

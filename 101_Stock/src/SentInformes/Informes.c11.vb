@@ -101,6 +101,35 @@ Partial Public Class Informes
         Return LlenarInforme("StockValorizado", consulta, "@DECIMALES", decimales, "@COMPRADESDE", compraDesde, "@COMPRAHASTA", compraHasta)
     End Function
 
+    ''' <summary>
+    ''' Control de Carga de Remisión: the lines of the sales of the ranges (condiciones on S, V, T,
+    ''' CL, VE, Z and M, ending in the screen's ORDER BY on NUMSUCURSAL, NUMERO and LINEANUMERO),
+    ''' in the report currency; the texts are the report's header.
+    ''' </summary>
+    Public Function infControlCargaVentas(ByVal moneda As Object, ByVal desMoneda As String, ByVal cotizacion As String, ByVal decimales As Integer,
+                                          ByVal sucursalDesde As String, ByVal desSucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalHasta As String,
+                                          ByVal comprobanteDesde As String, ByVal desComprobanteDesde As String, ByVal comprobanteHasta As String, ByVal desComprobanteHasta As String,
+                                          ByVal clienteDesde As String, ByVal desClienteDesde As String, ByVal clienteHasta As String, ByVal desClienteHasta As String,
+                                          ByVal vendedorDesde As String, ByVal desVendedorDesde As String, ByVal vendedorHasta As String, ByVal desVendedorHasta As String,
+                                          ByVal numeroDesde As String, ByVal numeroHasta As String, ByVal zonaDesde As String, ByVal desZonaDesde As String,
+                                          ByVal zonaHasta As String, ByVal desZonaHasta As String, ByVal monedaDesde As String, ByVal desMonedaDesde As String,
+                                          ByVal monedaHasta As String, ByVal desMonedaHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                          ByVal condiciones As String, ByVal canAutoriza As Byte, ByVal discriminaIva As Byte, ByVal tipoPrecio As Byte,
+                                          ByVal modalidadPago As Byte, ByVal orden As String) As DataSet
+        Dim precio As String = EnMoneda("ISNULL(D.PRECIOVENTABRUTO, 0)", "V")
+        Return LlenarInforme("ControlCargaVentas", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(V.NUMVENTA) AS NUMERO, D.LINEANUMERO, " &
+            "ISNULL(RTRIM(T.DESCOMPROBANTE), '') AS COMPROBANTE, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHA, CONVERT(VARCHAR(10), V.FECHAENTREGA, 103) AS FECHAENTREGA, " &
+            "ISNULL(CL.NUMCLIENTE, '') AS NUMCLIENTE, ISNULL(RTRIM(CL.NOMBRE), '') AS CLIENTE, ISNULL(VE.NUMVENDEDOR, '') AS NUMVENDEDOR, ISNULL(Z.NUMZONA, '') AS NUMZONA, " &
+            "RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, D.CANTIDADVENTA AS CANTIDAD, " & precio & " AS PRECIO, D.CANTIDADVENTA * " & precio & " AS TOTAL, " &
+            "@DESMONEDA AS MONEDA, @FECHADESDE AS FECHADESDE, @FECHAHASTA AS FECHAHASTA, @EMPRESADES AS EMPRESA " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = V.CODCOMPROBANTE " &
+            "LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = V.CODVENDEDOR " &
+            "LEFT JOIN ZONA Z ON Z.CODZONA = CL.CODZONA LEFT JOIN MONEDA M ON M.CODMONEDA = V.CODMONEDA " &
+            "WHERE V.CODEMPRESA = @EMPRESA " & condiciones,
+            ConMoneda(moneda, cotizacion, decimales, "@DESMONEDA", desMoneda, "@FECHADESDE", fechaDesde, "@FECHAHASTA", fechaHasta, "@EMPRESADES", empDescripcion))
+    End Function
+
     Private Function Estadistico(ByVal tabla As String, ByVal cantidad As String, ByVal importe As String, ByVal desde As String, ByVal condicion As String,
                                  ByVal resultado As Byte, ByVal mayores As Byte, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMoneda As String,
                                  ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String) As DataSet

@@ -1,4 +1,5 @@
 Namespace Stock
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class ControlEnvioRemisión
     Inherits MetroFramework.Forms.MetroForm
 
