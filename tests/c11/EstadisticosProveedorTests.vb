@@ -13,7 +13,7 @@ Public Class C11Collection
 End Class
 
 <Collection("c11")>
-Public Class EstadisticosTests
+Public Class EstadisticosProveedorTests
 
     Private ReadOnly servidor As SqlServerFixture
 
