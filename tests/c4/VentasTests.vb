@@ -25,6 +25,7 @@ Public Class VentasTests
         Principal.EmpCodigo = 1 : Principal.EmpDescripcion = "EMPRESA"
         Principal.SucCodigo = 1 : Principal.SucDescripcion = "CASA CENTRAL"
         Principal.UsuCodigo = 1 : Principal.NumSistemas = "2"
+        Principal.MDI = Nothing ' the screens run as their handlers create them, not under a main window another test disposed
         Principal.funcion = New Funcion.Funcion
         Principal.informe = New SentInformes.Informes With {.empCodigo = 1, .empDescripcion = "EMPRESA"}
         Sesion.CargarConfiguraciones()
@@ -105,6 +106,17 @@ Public Class VentasTests
         Assert.Equal($"1|GS|1|1|{Now:dd/MM/yyyy}", visto)
     End Sub
 
+    ''' <summary>Runs the control's own handler of that event (OnValidated, OnClick ...), as leaving or clicking it does.</summary>
+    Private Shared Sub Evento(ByVal control As Control, ByVal metodo As String)
+        GetType(Control).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>The text typed in the field; the next field that takes the focus validates it.</summary>
+    Private Shared Sub Escribir(ByVal caja As Control, ByVal texto As String)
+        caja.Focus()
+        caja.Text = texto
+    End Sub
+
     ''' <summary>
     ''' Shows the screen as its menu item does (ShowDialog); once it is shown, enPantalla runs and the screen is
     ''' closed. The message boxes and dialogs it opens meanwhile are closed.
@@ -125,6 +137,34 @@ Public Class VentasTests
             cierre.Start()
             pantalla.ShowDialog()
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub PresupuestoDeVentas_Grabar_GuardaElPresupuestoConSuLineaAlPrecioDelCostoMasLaUtilidad()
+        Monedas()
+        Valor("INSERT INTO TIPOCOMPROBANTE (CODCOMPROBANTE, CODEMPRESA, NUMTIPOCOMPRO, DESCOMPROBANTE, VENTAS) VALUES (73, 1, '73', 'PRESUPUESTO', 0)")
+        ' This machine's voucher row: the last quote number given, 14.
+        Principal.IpMaquina = "127.0.0.1"
+        Valor("INSERT INTO DETPC (IP, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, RANGO1, RANGO2, ULTIMO) VALUES ('127.0.0.1', 1, 1, 73, 1, 999, 14)")
+        Valor("INSERT INTO VENDEDOR (CODVENDEDOR, CODEMPRESA, NUMVENDEDOR, DESVENDEDOR) VALUES (73, 1, '73', 'ANA')")
+        Valor("INSERT INTO CLIENTES (CODCLIENTE, CODEMPRESA, NUMCLIENTE, APELLIDO, NOMBRE, CODTIPOCLIENTE, CODVENDEDOR, DIASVENCIMIENTO, CODLISTA, CLIENTEEXENTO) VALUES (73, 1, '73', 'PEREZ', 'JUAN', 1, 73, 30, 0, 0)")
+        Valor("INSERT INTO IVA (CODIVA, CODEMPRESA, NUMIVA, DESIVA, PORCENTAJEIVA, COHEFICIENTE, PRIORIDAD) VALUES (73, 1, '10', 'IVA 10', 10, 1, 1)")
+        Valor("INSERT INTO DESCUENTOPRODUCTO (CODDESCUENTO, CODEMPRESA, NUMDESCUENTO, PORCENTAJEDESCUENTO) VALUES (73, 1, '0', 0)")
+        Valor("INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, PRODUCTOACTIVO, DESPRODUCTO, CODMONEDA, CODIVA, CODDESCUENTO, ULTIMOCOSTO, COSTOANTERIOR, COSTOPP, PORCUTILIDAD, PORCUTILIDAD2) " &
+              "VALUES (73, 1, '7300', 1, 'TORNILLO', 1, 73, 73, 1000, 1000, 1000, 50, 0)")
+        Using pantalla As New PresupuestoLordalix
+            Mostrar(pantalla, Sub()
+                                  Escribir(pantalla.TextBox3, "73")
+                                  Escribir(pantalla.TextBox2, "73")
+                                  Escribir(pantalla.TextBox9, "7300")
+                                  Escribir(pantalla.TxtMoneda3, "2")
+                                  Evento(pantalla.Volcar2, "OnClick")
+                                  pantalla.cmdGrabar.PerformClick()
+                              End Sub)
+        End Using
+        Assert.Equal("15|73|73|1", CStr(Valor("SELECT NUMPRESUPUESTO + '|' + CONVERT(VARCHAR, CODCLIENTE) + '|' + CONVERT(VARCHAR, CODVENDEDOR) + '|' + CONVERT(VARCHAR, CODMONEDA) FROM PRESUPUESTOVENTAS WHERE CODCOMPROBANTE = 73")))
+        Assert.Equal("2|1500", CStr(Valor("SELECT CONVERT(VARCHAR, CONVERT(INT, D.CANTIDAD)) + '|' + CONVERT(VARCHAR, CONVERT(INT, D.PRECIOVENTABRUTO)) FROM PRESUPUESTOVENTASDETALLE D " &
+                                          "INNER JOIN PRESUPUESTOVENTAS P ON P.CODPRESUPUESTO = D.CODPRESUPUESTO WHERE P.CODCOMPROBANTE = 73 AND D.CODPRODUCTO = 73")))
     End Sub
 
     <Fact>
