@@ -18,7 +18,7 @@ Partial Public Class Funcion
     Public Shadows Function Descripcion_Tabla(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal variable_ingresada As String, ByVal codigo_empresa As String, Optional ByVal opcion As Object = Nothing) As String
         Dim valor As Object
         Try
-            valor = Consultar("SELECT RTRIM(" & nombre_campo & ") AS DESCRIPCION FROM " & nombre_tabla & " WHERE " & campo_buscado & " = @VALOR AND CODEMPRESA = @EMPRESA", If(variable_ingresada, ""), If(codigo_empresa, ""), "DESCRIPCION")
+            valor = Consultar("SELECT RTRIM(" & nombre_campo & ") AS DESCRIPCION FROM " & nombre_tabla & " WHERE " & campo_buscado & " = @VALOR AND CODEMPRESA = @EMPRESA", If(variable_ingresada, ""), If(codigo_empresa, ""))
         Catch ex As Exception
             MsgBox(ex.ToString)
             Return CStr(0)
@@ -244,10 +244,10 @@ Partial Public Class Funcion
     ''' its quote and goes on, such as "5' AND ESTADO = '1" or "1' --". The company's leading number
     ''' is bound and the rest is appended after @EMPRESA. In a value, the text up to the quote that
     ''' closes it ('' stands for a quote inside the value) is bound, and the rest is appended after
-    ''' @VALOR with the closing quote that the template had. With a column named, the value is that
-    ''' column's: callers that open the field with "'') AS NADA, " put the value they want second.
+    ''' @VALOR with the closing quote that the template had. The value is the column named DESCRIPCION
+    ''' where there is one (callers that open the field with "'') AS NADA, " put it second), else the first.
     ''' </summary>
-    Private Function Consultar(ByVal consulta As String, ByVal valor As Object, Optional ByVal empresa As Object = Nothing, Optional ByVal columna As String = Nothing) As Object
+    Private Function Consultar(ByVal consulta As String, ByVal valor As Object, Optional ByVal empresa As Object = Nothing) As Object
         If TypeOf valor Is String Then
             Dim texto As String = CStr(valor)
             Dim i As Integer = 0
@@ -280,11 +280,11 @@ Partial Public Class Funcion
             Dim cmd As New SqlCommand(consulta, conn)
             If valor IsNot Nothing Then cmd.Parameters.AddWithValue("@VALOR", valor)
             If empresa IsNot Nothing Then cmd.Parameters.AddWithValue("@EMPRESA", empresa)
-            ' A caller that puts another column before it (RTRIM('') AS NADA, ...) gets the one named DESCRIPCION (or the column asked for).
+            ' A caller that puts another column before it (RTRIM('') AS NADA, ...) gets the one named DESCRIPCION.
             Using dr = cmd.ExecuteReader()
                 If Not dr.Read() Then Return Nothing
                 For c As Integer = 0 To dr.FieldCount - 1
-                    If dr.GetName(c) = If(columna, "DESCRIPCION") Then Return dr.GetValue(c)
+                    If dr.GetName(c) = "DESCRIPCION" Then Return dr.GetValue(c)
                 Next
                 Return dr.GetValue(0)
             End Using

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports Stock
 Imports Xunit
 
-<CollectionDefinition("Ventas", DisableParallelization:=True)>
+<CollectionDefinition("Ventas")>
 Public Class VentasCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
