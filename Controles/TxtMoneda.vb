@@ -53,12 +53,14 @@ Namespace TxtMoneda
 
         ''' <summary>
         ''' Takes a value written in the current culture (a number passed in is written that way
-        ''' by the call) and fills Text and TxtMonedaBase from it, rounded to TxtMonedaDecimales
+        ''' by the call), or as SQL writes it (STR's "          10.00", whose point groups no
+        ''' thousands), and fills Text and TxtMonedaBase from it, rounded to TxtMonedaDecimales
         ''' with midpoints away from zero.
         ''' </summary>
         Public Sub TextoSQL(ByVal valor As String)
             Dim numero As Decimal
-            If valor Is Nothing OrElse Not Decimal.TryParse(valor.Trim, NumberStyles.Number Or NumberStyles.AllowExponent, CultureInfo.CurrentCulture, numero) Then
+            Dim cultura As CultureInfo = If(valor IsNot Nothing AndAlso Agrupado(valor), CultureInfo.CurrentCulture, CultureInfo.InvariantCulture)
+            If valor Is Nothing OrElse Not Decimal.TryParse(valor.Trim, NumberStyles.Number Or NumberStyles.AllowExponent, cultura, numero) Then
                 Text = ""
                 TxtMonedaBase = "0"
                 Return
@@ -71,6 +73,13 @@ Namespace TxtMoneda
             End If
             TxtMonedaBase = numero.ToString(CultureInfo.InvariantCulture)
         End Sub
+
+        ''' <summary>Whether each group separator of the text stands before three digits, as the culture writes thousands.</summary>
+        Private Shared Function Agrupado(ByVal valor As String) As Boolean
+            Dim formato As NumberFormatInfo = CultureInfo.CurrentCulture.NumberFormat
+            Dim entero As String = valor.Trim.Split({formato.NumberDecimalSeparator}, StringSplitOptions.None)(0)
+            Return entero.Split({formato.NumberGroupSeparator}, StringSplitOptions.None).Skip(1).All(Function(grupo) grupo.Length = 3)
+        End Function
 
         ''' <summary>Same as TextoSQL; the forms call it for the shown text they assign.</summary>
         Public Sub TextoText(ByVal valor As String)

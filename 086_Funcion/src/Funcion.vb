@@ -87,10 +87,12 @@ Partial Public Class Funcion
     End Function
 
     ''' <summary>
-    ''' The first column of the first row, Nothing when there is no row.
+    ''' The first column of the first row, Nothing when there is no row or it is NULL (the screens put
+    ''' it straight into a box or a number: an empty MAX gives them an empty text or 0).
     ''' </summary>
     Public Function ExecuteScalar(ByVal consulta As String) As Object
-        Return Consultar(consulta, Nothing)
+        Dim valor As Object = Consultar(consulta, Nothing)
+        Return If(IsDBNull(valor), Nothing, valor)
     End Function
 
     Public Function EjecutarConsultaRapida2_0(ByVal consulta As String) As Object

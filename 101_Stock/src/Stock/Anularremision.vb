@@ -12,7 +12,7 @@ Partial Public Class AnularRemision
     Inherits System.Windows.Forms.Form
     Private sentFuncion As New Funcion.Funcion
     Private sentVentas As New SentVentas.Ventas
-    Private sentEntregaMercaderia As New sentEntregaMercaderia.EntregaMercaderia
+    Private sentEntregaMercaderia As New SentEntregaMercaderiaManualDE.EntregaMercaderiaManualDE
     Private ultimoinventario As String
     Private codSucursal As Long
     Private dtDetalle As DataTable
@@ -442,7 +442,7 @@ Partial Public Class AnularRemision
                     If electronico <> 0 Then 'true
                         cdc = funcion.Descripcion_Tabla("CDC", "REMISIONDE", ("CODREMISION =" & TextBox4.Tag & " -----"), 1, 1, True)
 
-                        If Await FacturacionElectronica.Cancelacion.AnularComprobante(cdc, Label1.Text, CInt(TextBox1.Tag), TextBox4.Text.Trim.Substring(0, 3), FacturacionElectronica.NotaRemisionDE.getDatosTabla(True)) = True Then
+                        If Await If(inutilizar, InutilizarNumero(), FacturacionElectronica.Cancelacion.AnularComprobante(cdc, Label1.Text, CInt(TextBox1.Tag), TextBox4.Text.Trim.Substring(0, 3), FacturacionElectronica.NotaRemisionDE.getDatosTabla(True))) = True Then
                             Dim num As String = TextBox4.Text
                             Dim codRemision As Long = TextBox4.Tag
                             Dim tarea As New System.Threading.Tasks.Task(Sub()

@@ -107,7 +107,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 CargarDetalle()
             ElseIf transf <> 0 Then
                 ' venta is 0 in this branch, since any nonzero sale took the branch above.
-                dsMoverVentas = Me.sentEntregaMercaderia.DsRecorrerDescripcionTransferencia(Numero, TextBox1.Text.Trim, Principal.EmpCodigo, venta)
+                dsMoverVentas = Me.sentEntregaMercaderiaManualDE.DsRecorrerDescripcionTransferencia(Numero, TextBox1.Text.Trim, Principal.EmpCodigo, venta)
                 Label1.Text = "Sucursal Destino:"
                 Label28.Visible = False
                 ' Transfers bind no seller, so the seller fields stay hidden.
@@ -257,7 +257,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
         limpiarDetalle()
         myDataSet = New DataSet
 
-        dr = Me.sentEntregaMercaderia.drDetalleVentas2(Val(TextBox1.Text), venta)
+        dr = Me.sentEntregaMercaderia.drDetalleVentas2(Val(TextBox1.Text), presu)
 
         MakeTable()
         MakeTableDetVenta()
@@ -274,7 +274,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 cod = sentFuncion.Descripcion_Tabla("CodProducto", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo, True)
                 TxtMoneda3.Text = dr.Item("CANTIDADVENTA")
                 TxtMoneda2.Text = dr.Item("CANTIDADENTREGA")
-                TxtMoneda4.Text = Me.sentEntregaMercaderia.Entrega_Ventas(cod, TextBox1.Text, venta)
+                TxtMoneda4.Text = Me.sentEntregaMercaderia.Entrega_Ventas2(cod, TextBox1.Text, presu)
                 TxtMoneda3.TextoSQL(TxtMoneda3.Text)
                 TxtMoneda2.TextoSQL(TxtMoneda2.Text)
                 TxtMoneda4.TextoSQL(TxtMoneda4.Text)
@@ -318,7 +318,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
         Dim receta As Long = 0
         Dim dt2 As DataTable
         detEntrega.Rows.Clear()
-        dt2 = Me.sentEntregaMercaderia.drDetallecompro(Val(TextBox1.Text), venta)
+        dt2 = Me.sentEntregaMercaderia.drDetallecompro(Val(TextBox1.Text), presu)
         limpiarDetalle()
 
         Try
@@ -331,7 +331,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 cod = sentFuncion.Descripcion_Tabla("CodProducto", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo, True)
                 TxtMoneda3.Text = dt2.Rows(I)("CANTIDADVENTA")
                 TxtMoneda2.Text = dt2.Rows(I)("CANTIDADENTREGA")
-                TxtMoneda4.Text = Me.sentEntregaMercaderia.Entrega_Ventas(cod, TextBox1.Text, venta)
+                TxtMoneda4.Text = Me.sentEntregaMercaderia.Entrega_Ventas2(cod, TextBox1.Text, presu)
                 TxtMoneda3.TextoSQL(TxtMoneda3.Text)
                 TxtMoneda2.TextoSQL(TxtMoneda2.Text)
                 TxtMoneda4.TextoSQL(TxtMoneda4.Text)
@@ -382,7 +382,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
         limpiarDetalle()
         myDataSet = New DataSet
 
-        dr = Me.sentEntregaMercaderia.drDetalleVentas2(Val(TextBox1.Text), venta)
+        dr = Me.sentEntregaMercaderia.drDetalleVentas2(Val(TextBox1.Text), presu)
 
         MakeTable()
         MakeTableDetVenta()
@@ -399,7 +399,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 cod = sentFuncion.Descripcion_Tabla("CodProducto", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo, True)
                 TxtMoneda3.Text = dr.Item("CANTIDADVENTA")
                 TxtMoneda2.Text = dr.Item("CANTIDADENTREGA")
-                TxtMoneda4.Text = Me.sentEntregaMercaderia.Entrega_Ventas(cod, TextBox1.Text, venta)
+                TxtMoneda4.Text = Me.sentEntregaMercaderia.Entrega_Ventas2(cod, TextBox1.Text, presu)
                 TxtMoneda3.TextoSQL(TxtMoneda3.Text)
                 TxtMoneda2.TextoSQL(TxtMoneda2.Text)
                 TxtMoneda4.TextoSQL(TxtMoneda4.Text)

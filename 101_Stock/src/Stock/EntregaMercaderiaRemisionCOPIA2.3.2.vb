@@ -4,7 +4,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
     Inherits System.Windows.Forms.Form
 
 #Region "AvMakeDataSet"
-    Private Sub MakeDataSet()
+    Private Sub MakeDataSet(Optional ByVal linea As Integer = 0)
         ' The checks look tables up by name. A second call can then reuse the dataset without
         ' adding the same table twice, which would throw. This relies on the tables' TableName
         ' matching these strings.

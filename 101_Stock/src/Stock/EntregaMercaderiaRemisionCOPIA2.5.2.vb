@@ -145,8 +145,8 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                     ' the block goes straight to the reset below.
                     If cmdGrabar.Text = "&Grabar" Then
 
-                        ' insertar returns the new CODENTREGA, and 0 means nothing was saved.
-                        ag = Me.sentEntregaMercaderia.insertar(CLng(TextBox1.Text), Principal.EmpCodigo, Principal.SucCodigo, CInt(TextBox29.Tag), Principal.UsuCodigo, TextBox30.Text, detEntrega, Principal.IpMaquina2, Nuevo, TextBox29.Text, TextBox31.Text, CLng(Val(TextBox32.Tag)), CLng(Val(TextBox33.Tag)), RTrim(TextBox6.Text), CodComp, TextBox38.Tag, TextBox39.Text, TextBox40.Text, TextBox41.Text, TextBox42.Text, NroTimbrado, nrotimb, TextBox43.Text, Principal.NroVersion, NroSerie, iniciovigencia, Principal.SucursalTimbrado, Principal.PuntoExpedicion, CLng(TxtResponsableremision.Tag), CLng(TxtResponsablecosto.Tag), CLng(TxtCondicionnegociacion.Tag), CLng(TxtMotivoemision.Tag))
+                        ' insertarventa returns the new CODREMISION (the note and its lines in REMISION), and 0 means nothing was saved.
+                        ag = Me.sentEntregaMercaderia.insertarventa(CLng(TextBox1.Text), Principal.EmpCodigo, Principal.SucCodigo, CInt(TextBox29.Tag), Principal.UsuCodigo, CLng(Val(TextBox2.Tag)), TextBox30.Text, detEntrega, Principal.IpMaquina2, Nuevo, TextBox29.Text, TextBox31.Text, CLng(Val(TextBox32.Tag)), CLng(Val(TextBox33.Tag)), RTrim(TextBox6.Text), CodComp, TextBox38.Tag, TextBox39.Text, TextBox40.Text, TextBox41.Text, TextBox42.Text, Principal.SucursalTimbrado, Principal.PuntoExpedicion, nrotimb, Principal.IpMaquina)
 
 
                         If ag = 0 Then
@@ -156,11 +156,11 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                             CargarDatos = True
                             ' The date filter takes TextBox30 as a literal, with single quotes
                             ' doubled so the text cannot close the string.
-                            CODIGO = CInt(sentFuncion.ExecuteScalar("SELECT ISNULL(CODVENTA,0) FROM VENTASENTREGA where CODEMPRESA= " & Principal.EmpCodigo & " AND   CODENTREGA = " & ag & " AND CAST(FECHAENTREGA AS DATE)='" & Replace(TextBox30.Text.Trim, "'", "''") & "' /*AND CODCOMPROBANTE = " & TextBox35.Tag & "*/  "))
-                            numero = sentFuncion.Descripcion_Tabla("NUMREMISION", "VENTASENTREGA", "CODENTREGA", ag, Principal.EmpCodigo)
+                            CODIGO = CInt(sentFuncion.ExecuteScalar("SELECT ISNULL(CODVENTA,0) FROM REMISION where CODEMPRESA= " & Principal.EmpCodigo & " AND   CODREMISION = " & ag & " AND CAST(FECHAENTREGA AS DATE)='" & Replace(TextBox30.Text.Trim, "'", "''") & "' /*AND CODCOMPROBANTE = " & TextBox35.Tag & "*/  "))
+                            numero = sentFuncion.Descripcion_Tabla("NUMREMISION", "REMISION", "CODREMISION", ag, Principal.EmpCodigo)
                             ' The electronic document is sent whether or not a remission number
                             ' came back. The code passed is looked up again from that number.
-                            EnviarComprobanteElectronico(sentFuncion.Validar_Tabla("CODENTREGA", "VENTASENTREGA", "NUMREMISION", numero, Principal.EmpCodigo), CShort(TextBox17.Tag))
+                            EnviarComprobanteElectronico(sentFuncion.Validar_Tabla("CODREMISION", "REMISION", "NUMREMISION", numero, Principal.EmpCodigo), CShort(TextBox17.Tag))
 
                             '-----------------------------------------------------------------------------------------------------------------
                             If Not numero = "" Then
@@ -247,9 +247,9 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                     Dim dt As DataTable = FnFE.FuncionFE.makeDataTable("CODENTREGA")
                     dt.Rows.Add(CodRemision)
                     Dim nroTimb As String = TextBox4.Text.Trim.Substring(0, 3)
-                    fe.ProcesarDocumentoElectronicoAsincrono(dt, nroTimb, codComp)
+                    fe.ProcesarDocumentoElectronicoAsincrono(dt, nroTimb, codComp, FacturacionElectronica.Ws.TipoProcesado.REMISION, True)
                 Else
-                    fe.ProcesarDocumentoElectronicoSincrono(CodRemision)
+                    fe.ProcesarDocumentoElectronicoSincrono(CodRemision, True)
                 End If
             End If
         End If

@@ -40,9 +40,9 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
             End If
 
             If venta = 1 Then
-                dr = sentEntregaMercaderia.drDetalleRemision2(Val(TextBox1.Text), venta)
+                dr = sentEntregaMercaderia.drDetalleRemision2(Val(TextBox1.Text), presu)
             ElseIf transf = 1 Then
-                dr = sentEntregaMercaderia.drDetalleRemisionTransf(Val(TextBox1.Text), venta)
+                dr = sentEntregaMercaderiaManualDE.drDetalleRemisionTransf(Val(TextBox1.Text), venta)
             End If
             If venta = 1 Then
                 estadoventa = sentFuncion.Validar_Tabla("ESTADO", "VENTAS", "CODVENTA", existeCompro, EmpCodigo, True)
@@ -165,9 +165,9 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
             End If
 
             If venta = 1 Then
-                dr = sentEntregaMercaderia.drDetalleRemision2(Val(TextBox1.Text), venta)
+                dr = sentEntregaMercaderia.drDetalleRemision2(Val(TextBox1.Text), presu)
             ElseIf transf = 1 Then
-                dr = sentEntregaMercaderia.drDetalleRemisionTransf(Val(TextBox1.Text), transf)
+                dr = sentEntregaMercaderiaManualDE.drDetalleRemisionTransf(Val(TextBox1.Text), transf)
             End If
             If venta = 1 Then
                 estadoventa = sentFuncion.Validar_Tabla("ESTADO", "VENTAS", "CODVENTA", existeCompro, EmpCodigo, True)

@@ -216,7 +216,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
     ''' Linea is 1-based.
     ''' </summary>
     Private Sub Calculos()
-        dr = sentEntregaMercaderia.Producto_Ventas(Val(TextBox9.Tag), TextBox1.Text, venta)
+        dr = sentEntregaMercaderiaManualDE.Producto_Ventas(Val(TextBox9.Tag), TextBox1.Text, presu)
         ' With an empty sold amount, the field is set to 0 and no check is made. The reader is
         ' still closed below.
         If TxtMoneda3.Text = "" Then

@@ -33,7 +33,6 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
     Public sentfuncion2 As New Funcion.Cadenas
 
     Public sentEntregaMercaderia As New sentEntregaMercaderia.EntregaMercaderia
-    Dim sentdetpc As New SentRangoComprobante.RangoComprobante
     Dim myDataSet As New DataSet("myDataSet")
     Dim myDataSet2 As New DataSet("myDataSet2")
     Dim detEntrega As New DataTable("detEntrega")

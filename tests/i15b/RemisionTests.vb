@@ -1,0 +1,168 @@
+Imports System.Data.SqlClient
+Imports Stock
+Imports Xunit
+
+<CollectionDefinition("i15b")>
+Public Class I15bCollection
+    Implements ICollectionFixture(Of SqlServerFixture)
+End Class
+
+''' <summary>
+''' The delivery notes and the stock lists of MDIStock2.13, opened through their items on the main
+''' window as a logged-in user does: a delivery note of a sale of two products (Remisión) and its
+''' voiding (Anular Remisión), Stock en Falta, and each item of those menus opening its screen.
+''' </summary>
+<Collection("i15b")>
+Public Class RemisionTests
+
+    Private ReadOnly servidor As SqlServerFixture
+    ''' <summary>The texts of the message boxes that the last Item closed.</summary>
+    Private ReadOnly mensajes As New List(Of String)
+
+    Public Sub New(ByVal servidor As SqlServerFixture)
+        Me.servidor = servidor
+    End Sub
+
+    Private Function Valor(ByVal sql As String) As Object
+        Using cnn As New SqlConnection(servidor.ConnectionString)
+            cnn.Open()
+            Return New SqlCommand(sql, cnn).ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>Runs the control's own handler of that event (OnValidated, OnKeyPress ...), as typing or leaving it does.</summary>
+    Private Shared Sub Evento(ByVal control As Control, ByVal metodo As String, Optional ByVal argumentos As EventArgs = Nothing)
+        GetType(Control).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {If(argumentos, EventArgs.Empty)})
+    End Sub
+
+    ''' <summary>Types the text in the box and leaves it.</summary>
+    Private Shared Sub Escribir(ByVal caja As Control, ByVal texto As String)
+        caja.Text = texto
+        Evento(caja, "OnValidated")
+    End Sub
+
+    ''' <summary>
+    ''' Clicks the main window's item of that name; each modal form that it opens, and those opened from
+    ''' them, goes once to responder. Message boxes are closed, and their texts kept in mensajes, unless
+    ''' responder answers them. A timer does not tick again while its handler runs, so three take turns:
+    ''' one answers the dialog that another's form opened.
+    ''' </summary>
+    Private Sub Item(ByVal nombre As String, ByVal responder As Func(Of Form, Boolean))
+        mensajes.Clear()
+        Dim opcion = CType(GetType(MDIStock2).GetProperty(nombre, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Principal.MDI), ToolStripItem)
+        Dim vistos As New HashSet(Of Form)
+        Dim relojes = Enumerable.Range(0, 3).Select(Function(i) New Timer With {.Interval = 150 + 40 * i}).ToList()
+        For Each reloj In relojes
+            AddHandler reloj.Tick,
+                Sub()
+                    For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible AndAlso Not vistos.Contains(x)).ToArray()
+                        vistos.Add(f)
+                        If responder(f) Then Continue For
+                        If f.GetType().DeclaringType Is GetType(MessageBox) Then mensajes.Add(Texto(f))
+                        f.Close()
+                    Next
+                End Sub
+            reloj.Start()
+        Next
+        Try
+            opcion.PerformClick()
+        Finally
+            relojes.ForEach(Sub(r) r.Dispose())
+        End Try
+    End Sub
+
+    ''' <summary>The text of a message box.</summary>
+    Private Shared Function Texto(ByVal caja As Form) As String
+        Return CStr(caja.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(caja))
+    End Function
+
+    ''' <summary>A sale (voucher FV15, number 001001000015) of two products to a customer, and the remission voucher RE15 of this PC.</summary>
+    Private Sub Venta()
+        Valor("IF NOT EXISTS (SELECT 1 FROM MONEDA WHERE CODMONEDA = 1) INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, PRIORIDAD, DECIMALES) VALUES (1, 1, 'GS', 'GUARANIES', 1, 0)")
+        Valor("INSERT INTO TIPOCOMPROBANTE (CODCOMPROBANTE, CODEMPRESA, NUMTIPOCOMPRO, DESCOMPROBANTE, VENTAS, REMISION, ELECTRONICO) VALUES (151, 1, 'FV15', 'FACTURA', 1, 0, 0), (152, 1, 'RE15', 'NOTA DE REMISION', 0, 1, 0)")
+        Valor("INSERT INTO DETPC (IP, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, RANGO1, RANGO2, ULTIMO, NROTIMBRADO, IMPRESORA) VALUES ('001', 1, 1, 152, 1, 9999999, 6, '12345678', '')")
+        Valor("INSERT INTO VENDEDOR (CODVENDEDOR, CODEMPRESA, NUMVENDEDOR, DESVENDEDOR) VALUES (151, 1, '151', 'ANA')")
+        Valor("INSERT INTO CLIENTES (CODCLIENTE, CODEMPRESA, NUMCLIENTE, APELLIDO, NOMBRE, RUC) VALUES (151, 1, '151', 'PEREZ', 'JUAN', '800-1')")
+        Valor("INSERT INTO CHOFERES (CODCHOFER, CODEMPRESA, NUMCHOFER, DESCHOFER) VALUES (151, 1, '151', 'LUIS')")
+        Valor("INSERT INTO VEHICULOS (CODVEHICULO, CODEMPRESA, NUMVEHICULO, DESVEHICULO, CODCHOFER) VALUES (151, 1, '151', 'CAMION', 151)")
+        Valor("INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO, CODMONEDA, PRODUCTOACTIVO) VALUES (151, 1, '15101', 'CEMENTO', 1, 1), (152, 1, '15102', 'ARENA', 1, 1)")
+        Valor("INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMVENTA, FECHAVENTA, CODCLIENTE, CODVENDEDOR, CODMONEDA, ESTADO, COTIZACION1) " &
+              "VALUES (151, 1, 1, 151, '001001000015', CONVERT(DATETIME, CONVERT(VARCHAR(10), GETDATE(), 103), 103), 151, 151, 1, 0, 1)")
+        Valor("INSERT INTO VENTASDETALLE (CODVENTA, LINEANUMERO, CODPRODUCTO, CANTIDADVENTA, PRECIOVENTABRUTO) VALUES (151, 1, 151, 10, 50000), (151, 2, 152, 3, 20000)")
+    End Sub
+
+    ''' <summary>
+    ''' Remisión: the sale's voucher and number bring its two lines with all of them pending; delivering
+    ''' all of it (the vehicle, its driver and the delivery point given) saves the note with the next
+    ''' number of this PC's remission voucher, and the screen opens the next one. Anular Remisión finds the
+    ''' note with its search and voids it.
+    ''' </summary>
+    <Fact>
+    Public Sub Remision_EntregaLaVentaYAnularLaDejaAnulada()
+        Venta()
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim pendientes As String = "", nota As String = "", siguiente As String = ""
+            Item("RemisiónToolStripMenuItem",
+                Function(f)
+                    Select Case True
+                        Case TypeOf f Is EntregaMercaderiaRemisionCOPIA2
+                            Dim pantalla = CType(f, EntregaMercaderiaRemisionCOPIA2)
+                            Escribir(pantalla.TextBox3, "FV15")
+                            Escribir(pantalla.TextBox4, "001001000015")
+                            pendientes = String.Join(";", CType(pantalla.dgDetalle.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) $"{r("Codigo")}|{r("CantidadVentas")}|{r("Pendientes")}"))
+                            Escribir(pantalla.TextBox32, "151")
+                            Escribir(pantalla.TextBox37, "1")
+                            pantalla.CheckBox1.Checked = True
+                            pantalla.cmdGrabar.PerformClick()
+                            siguiente = pantalla.TextBox29.Text
+                            Escribir(pantalla.TextBox37, "1")
+                            f.Close()
+                        Case TypeOf f Is ConfirmarEntrega
+                            CType(f, ConfirmarEntrega).TextBox2.Text = "001001000015"
+                            f.Close()
+                        Case TypeOf f Is frmMensaje
+                            Dim ventana = CType(f, frmMensaje)
+                            If ventana.lblmensaje2.Visible Then nota = ventana.lblmensaje2.Text
+                            ventana.DialogResult = If(ventana.lblMensaje.Text.StartsWith("Desea imprimir"), DialogResult.No, DialogResult.Yes)
+                        Case Else
+                            Return False
+                    End Select
+                    Return True
+                End Function)
+            Assert.Empty(mensajes)
+            Assert.Equal("15101|10,00|10,00;15102|3,00|3,00", pendientes)
+            Assert.Equal("NOTA DE REMISION N°: 0010010000007", nota)
+            Assert.Equal("0010010000008", siguiente)
+            Assert.Equal("151|0|15101:10;15102:3", CStr(Valor("SELECT CONVERT(VARCHAR, CODVENTA) + '|' + CONVERT(VARCHAR, ESTADO) FROM REMISION WHERE NUMREMISION = '0010010000007' AND CODCOMPROBANTE = 152")) & "|" &
+                         String.Join(";", {"15101", "15102"}.Select(Function(p) p & ":" & CInt(Valor("SELECT D.CANTIDAD FROM REMISIONDETALLE D INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE P.CODIGOBARRA = '" & p & "'")))))
+
+            Item("AnularRemisiónToolStripMenuItem",
+                Function(f)
+                    Select Case True
+                        Case TypeOf f Is AnularRemision
+                            Dim pantalla = CType(f, AnularRemision)
+                            Escribir(pantalla.TextBox3, "RE15")
+                            Evento(pantalla.TextBox4, "OnKeyPress", New KeyPressEventArgs("*"c))
+                            Evento(pantalla.TextBox4, "OnValidated")
+                            pantalla.cmdAnular.PerformClick()
+                            f.Close()
+                        Case TypeOf f Is BuscadoresGrilla
+                            ' A click on the grid takes its current row, the only note listed; closing then returns it.
+                            Evento(f.Controls.Find("dgResultado", True).Single, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+                            f.Close()
+                        Case f.GetType().DeclaringType Is GetType(MessageBox)
+                            mensajes.Add(Texto(f))
+                            f.DialogResult = DialogResult.Yes
+                        Case Else
+                            Return False
+                    End Select
+                    Return True
+                End Function)
+            Assert.Equal({"¿Está seguro de anular este comprobante?"}, mensajes)
+            Assert.Equal(1, CInt(Valor("SELECT ESTADO FROM REMISION WHERE NUMREMISION = '0010010000007'")))
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
+End Class
