@@ -178,7 +178,7 @@ Partial Public Class VentasDistribuidora
         ser.Abrir(sqlc)
 
         Dim deletedrows As Integer
-        Dim cadena As String = "http://203.0.113.10/rest/index.php/send_sale?username=" & Uri.EscapeDataString(UsuWeb.Trim) & "&password=" & Uri.EscapeDataString(PasWeb) & "&msisdn=" & Uri.EscapeDataString(NumeroTel) & "&amount=" & MontoCarga
+        Dim cadena As String = DireccionMinicarga() & "?username=" & Uri.EscapeDataString(UsuWeb.Trim) & "&password=" & Uri.EscapeDataString(PasWeb) & "&msisdn=" & Uri.EscapeDataString(NumeroTel) & "&amount=" & MontoCarga
         sql = ""
         sql = " DECLARE @MENSAJE VARCHAR(200)  EXEC @MENSAJE = [DBO].[MINICARGA]  @CADENA, ''  SELECT @MENSAJE AS MENSAJE "
         Try

@@ -36,6 +36,7 @@ namespace SqlServer
         readonly Dictionary<string, (SelectStatement sel, List<object[]> rows, int pos)> cursors = new Dictionary<string, (SelectStatement, List<object[]>, int)>(StringComparer.OrdinalIgnoreCase);
         readonly Dictionary<string, TableInfo> tableVars = new Dictionary<string, TableInfo>(StringComparer.OrdinalIgnoreCase);
         int tranCount, fetchStatus = -1; object retVal; long tranId, rowCount; bool noCount;
+        readonly Automation automation = new Automation();
         public string Database => cat.Name;
 
         public Engine(Server srv, string database, int id)
@@ -82,7 +83,8 @@ namespace SqlServer
             return script;
         }
 
-        public int CallProcedure(string name, List<(string name, ST type, object value)> args)
+        // outs, where given, takes the procedure's parameters as they end, by the position of the argument.
+        public int CallProcedure(string name, List<(string name, ST type, object value)> args, object[] outs = null)
         {
             string text;
             lock (cat) cat.Procs.TryGetValue(name, out text);
@@ -101,8 +103,11 @@ namespace SqlServer
                 frame[p.VariableName.Value] = new Var { T = t, V = Conv.To(v, t) };
             }
             var saved = vars; vars = frame; retVal = 0L;
-            try { foreach (var st in proc.StatementList.Statements) if (Run(st) == Flow.Return) break; return Status(); }
+            try { foreach (var st in proc.StatementList.Statements) if (Run(st) == Flow.Return) break; }
             finally { vars = saved; }
+            for (int i = 0; outs != null && i < args.Count; i++)
+                if (frame.TryGetValue(args[i].name ?? (i < proc.Parameters.Count ? proc.Parameters[i].VariableName.Value : ""), out var o)) outs[i] = o.V;
+            return Status();
         }
 
         int Status() => (int)(long)Conv.To(retVal ?? 0L, ST.Int);
@@ -510,11 +515,15 @@ namespace SqlServer
             {
                 var args = pr.Parameters.Select(p =>
                 {
-                    if (p.IsOutput) throw Unsupported(p);
+                    if (p.IsOutput && !(p.ParameterValue is VariableReference)) throw Unsupported(p);
                     var (v, t) = Eval(p.ParameterValue);
                     return (p.Variable?.Name, t ?? Conv.TypeOf(v), v);
                 }).ToList();
-                status = CallProcedure(pr.ProcedureReference.ProcedureReference.Name.BaseIdentifier.Value, args);
+                var outs = new object[args.Count];
+                var name = pr.ProcedureReference.ProcedureReference.Name.BaseIdentifier.Value;
+                status = name.StartsWith("sp_OA", StringComparison.OrdinalIgnoreCase) ? automation.Call(name, args, outs) : CallProcedure(name, args, outs);
+                for (int i = 0; i < args.Count; i++)
+                    if (pr.Parameters[i].IsOutput) { var v = Var(((VariableReference)pr.Parameters[i].ParameterValue).Name); v.V = Conv.To(outs[i], v.T); }
             }
             else throw Unsupported(ex);
             if (spec.Variable != null) { var v = Var(spec.Variable.Name); v.V = Conv.To((long)status, v.T); }

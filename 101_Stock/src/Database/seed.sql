@@ -24,5 +24,5 @@ BEGIN
         IVA_COMPRAS, IRE_COMPRAS, IRP_RSP_COMPRAS, NOIMPUTA_COMPRAS)
     VALUES (1, 1, '01/01/2024', '31/12/2030', 0, 0, 0, 0, 0, 0, 0, 0, 0)
     INSERT INTO CONFIGURACION_EMAIL (PUERTO, HOST, CREDENCIALMAIL, CREDENCIALPASSW, CORREODEENVIO, CC, BCC)
-    VALUES (25, 'localhost', 'stock', 'stock', 'stock@localhost', '', '')
+    VALUES (2525, 'localhost', 'stock', 'stock', 'stock@localhost', '', '')
 END
