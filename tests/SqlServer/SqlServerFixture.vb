@@ -18,23 +18,44 @@ Public Class SqlServerFixture
     Private ReadOnly carpeta As String
 
     Public Sub New()
+        Dim puerto = PuertoLibre()
+        Dim salida = AppDomain.CurrentDomain.BaseDirectory
+        carpeta = Path.Combine(Path.GetTempPath(), "sqlserver-" & Guid.NewGuid().ToString("N"))
+        proceso = Iniciar("SqlServer", $"--port {puerto} --data ""{carpeta}"" --run ""{Path.Combine(Raiz(), "101_Stock", "src", "Database", "seed.sql")}""", puerto)
+        ConnectionString = $"Data Source=localhost,{puerto};Initial Catalog=Net;User ID=sa;Password=Stock.2024"
+        Dim xml = $"<?xml version=""1.0"" encoding=""utf-8""?><configuration><Usuario><add key=""Conect"" value=""{ConnectionString}""/></Usuario></configuration>"
+        File.WriteAllText(Path.Combine(salida, "Total.xml"), xml)
+        File.WriteAllText(Path.Combine(salida, "Total_Producto.xml"), xml)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        SqlClient.SqlConnection.ClearAllPools()
+        Detener(proceso, carpeta)
+    End Sub
+
+    ''' <summary>A port of this machine that nothing listens on.</summary>
+    Public Shared Function PuertoLibre() As Integer
         Dim libre As New TcpListener(IPAddress.Loopback, 0)
         libre.Start()
-        Dim puerto = CType(libre.LocalEndpoint, IPEndPoint).Port
+        PuertoLibre = CType(libre.LocalEndpoint, IPEndPoint).Port
         libre.Stop()
-        Dim salida = AppDomain.CurrentDomain.BaseDirectory
-        Dim raiz = salida
-        Do Until File.Exists(Path.Combine(raiz, "Stock.sln"))
-            raiz = Path.GetDirectoryName(raiz)
+    End Function
+
+    ''' <summary>The checkout's root, the folder of Stock.sln.</summary>
+    Public Shared Function Raiz() As String
+        Raiz = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(Raiz, "Stock.sln"))
+            Raiz = Path.GetDirectoryName(Raiz)
         Loop
-        Dim exe = Directory.GetFiles(Path.Combine(raiz, "stubs", "SqlServer", "bin"), "SqlServer.exe", SearchOption.AllDirectories).
+    End Function
+
+    ''' <summary>Starts the stand-in stubs/NAME (its NAME.exe, the last built) with those arguments, and waits until it listens on puerto.</summary>
+    Public Shared Function Iniciar(ByVal nombre As String, ByVal argumentos As String, ByVal puerto As Integer) As Process
+        Dim exe = Directory.GetFiles(Path.Combine(Raiz(), "stubs", nombre, "bin"), nombre & ".exe", SearchOption.AllDirectories).
             OrderByDescending(Function(f) File.GetLastWriteTimeUtc(f)).First()
-        carpeta = Path.Combine(Path.GetTempPath(), "sqlserver-" & Guid.NewGuid().ToString("N"))
-        Dim argumentos = $"--port {puerto} --data ""{carpeta}"" --run ""{Path.Combine(raiz, "101_Stock", "src", "Database", "seed.sql")}"""
         Dim inicio = If(Type.GetType("Mono.Runtime") Is Nothing, New ProcessStartInfo(exe, argumentos), New ProcessStartInfo("mono", $"""{exe}"" {argumentos}"))
         inicio.UseShellExecute = False
-        proceso = Process.Start(inicio)
-        ConnectionString = $"Data Source=localhost,{puerto};Initial Catalog=Net;User ID=sa;Password=Stock.2024"
+        Dim proceso = Process.Start(inicio)
         Dim limite = DateTime.Now.AddSeconds(60)
         Do
             Try
@@ -45,13 +66,11 @@ Public Class SqlServerFixture
                 Threading.Thread.Sleep(200)
             End Try
         Loop
-        Dim xml = $"<?xml version=""1.0"" encoding=""utf-8""?><configuration><Usuario><add key=""Conect"" value=""{ConnectionString}""/></Usuario></configuration>"
-        File.WriteAllText(Path.Combine(salida, "Total.xml"), xml)
-        File.WriteAllText(Path.Combine(salida, "Total_Producto.xml"), xml)
-    End Sub
+        Return proceso
+    End Function
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        SqlClient.SqlConnection.ClearAllPools()
+    ''' <summary>Stops a stand-in that Iniciar started and deletes its data folder.</summary>
+    Public Shared Sub Detener(ByVal proceso As Process, ByVal carpeta As String)
         If Not proceso.HasExited Then proceso.Kill()
         proceso.WaitForExit(10000)
         Try
