@@ -337,6 +337,13 @@ Namespace stock
 
         End Sub
 
+        ' The line's last cost in the quote's currency (Label7.Tag), converted by the rate in
+        ' TxtMoneda4.Tag when the line was costed in another, rounded as cos1 is.
+        Private Function ConsultaCostoUltimo(ByVal costo As Decimal, ByVal moneda As Decimal) As Decimal
+            If Label7.Tag <> moneda Then costo = costo * TxtMoneda4.Tag
+            Return sentFuncion.Ajuste(costo, canDecimales)
+        End Function
+
 #End Region
 
 #Region " Botón Primero (|<) "
