@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-Public Class Clientes
+Partial Public Class Clientes
     Dim funcion As New Funcion.Funcion
     Dim auditoria As New SentAuditoria.Auditoria
     Private ser As BD.ABD

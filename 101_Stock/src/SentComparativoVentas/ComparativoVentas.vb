@@ -48,12 +48,29 @@ Public Class ComparativoVentas
         Return Grabar("DELETE FROM COMPARATIVOANUAL WHERE CODCOMPARATIVO = @CODIGO", codComparativo, numSucursal, desSucursal, "", Nothing, codEmpresa, codUsuario, 0, 0, 1)
     End Function
 
-    Private Function Leer(ByVal consulta As String, ByVal valor As Long) As DataTable
+    ''' <summary>
+    ''' Comparativo Anual Mensual: the year of a branch (its number) with its twelve months, as the
+    ''' screen shows them; ModificarComparativo changes the row of that branch and year.
+    ''' </summary>
+    Public Function insertarcomparativo(ByVal numSucursal As String, ByVal anio As String, ByVal enero As String, ByVal febrero As String, ByVal marzo As String, ByVal abril As String, ByVal mayo As String, ByVal junio As String, ByVal julio As String, ByVal agosto As String, ByVal septiembre As String, ByVal octubre As String, ByVal noviembre As String, ByVal diciembre As String, ByVal codEmpresa As Long, ByVal codUsuario As Long) As Boolean
+        Return Insertar(0, numSucursal, "", anio, enero, febrero, marzo, abril, mayo, junio, julio, agosto, septiembre, octubre, noviembre, diciembre, codEmpresa, codUsuario)
+    End Function
+
+    Public Function ModificarComparativo(ByVal numSucursal As String, ByVal anio As String, ByVal enero As String, ByVal febrero As String, ByVal marzo As String, ByVal abril As String, ByVal mayo As String, ByVal junio As String, ByVal julio As String, ByVal agosto As String, ByVal septiembre As String, ByVal octubre As String, ByVal noviembre As String, ByVal diciembre As String, ByVal codEmpresa As Long, ByVal codUsuario As Long) As Boolean
+        Dim codigo As DataTable = Leer("SELECT CODCOMPARATIVO FROM COMPARATIVOANUAL WHERE CODEMPRESA = @VALOR AND SUCURSAL = @SUCURSAL AND ANIO = @ANIO", codEmpresa, "@SUCURSAL", If(numSucursal, "").Trim, "@ANIO", CInt(Val(anio)))
+        If codigo.Rows.Count = 0 Then Return False
+        Return Modificar(CLng(codigo.Rows(0)(0)), numSucursal, "", anio, enero, febrero, marzo, abril, mayo, junio, julio, agosto, septiembre, octubre, noviembre, diciembre, codEmpresa, codUsuario)
+    End Function
+
+    Private Function Leer(ByVal consulta As String, ByVal valor As Long, ByVal ParamArray otros() As Object) As DataTable
         Dim dt As New DataTable
         Dim cnn As SqlConnection = ser.Abrir()
         Try
             Dim da As New SqlDataAdapter(consulta, cnn)
             da.SelectCommand.Parameters.AddWithValue("@VALOR", valor)
+            For i As Integer = 0 To otros.Length - 2 Step 2
+                da.SelectCommand.Parameters.AddWithValue(CStr(otros(i)), otros(i + 1))
+            Next
             da.Fill(dt)
         Finally
             ser.Cerrar(cnn)

@@ -16,12 +16,13 @@ Partial Public Class Informes
     End Function
 
     ''' <summary>
-    ''' The branches (SUCURSAL) with their zone, for Reportes.infSucursal.
+    ''' The branches (SUCURSAL) with their zone, for Reportes.infSucursal, by number (tipo 1) or in
+    ''' alphabetical order (0).
     ''' </summary>
-    Public Function InfSucursal() As DataSet
+    Public Function InfSucursal(Optional ByVal tipo As Integer = 1) As DataSet
         Return Lista("Sucursal", "SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(ISNULL(S.DIRECCION, '')) AS DIRECCION, " &
                      "RTRIM(ISNULL(S.TELEFONO, '')) AS TELEFONO, RTRIM(ISNULL(Z.DESZONA, '')) AS DESZONA, @EMPRESADES AS EMPRESA " &
-                     "FROM SUCURSAL S LEFT JOIN ZONA Z ON Z.CODZONA = S.CODZONA WHERE S.CODEMPRESA = @EMPRESA ORDER BY S.NUMSUCURSAL")
+                     "FROM SUCURSAL S LEFT JOIN ZONA Z ON Z.CODZONA = S.CODZONA WHERE S.CODEMPRESA = @EMPRESA ORDER BY " & If(tipo = 1, "S.NUMSUCURSAL", "S.DESSUCURSAL"))
     End Function
 
     ''' <summary>

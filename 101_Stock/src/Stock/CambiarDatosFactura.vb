@@ -5,7 +5,7 @@ Namespace Stock
 Partial Public Class CambiarDatosFactura
     Inherits System.Windows.Forms.Form
 
-    Dim objVentas As New SentVentas.Ventas
+    Dim objVentas As New SenVentasOrdenes.VentasOrdenes
     Dim codSucursal As Long
     Dim color1 As String
     Dim color2 As String

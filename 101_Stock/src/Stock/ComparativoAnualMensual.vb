@@ -12,7 +12,7 @@ Partial Public Class ComparativoAnualMensual
     Dim sentFuncion As New Funcion.Funcion
     Dim dtCodigo As Microsoft.Office.Interop.Excel.DataTable
     Dim dtDescripcion As Microsoft.Office.Interop.Excel.DataTable
-    Dim SentVentas As New SentVentas.Ventas
+    Dim SentVentas As New SentComparativoVentas.ComparativoVentas
 
     Sub New()
 

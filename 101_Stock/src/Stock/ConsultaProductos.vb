@@ -251,7 +251,7 @@ Partial Public Class ConsultaProductos
             ' The bindings are then cleared so later reloads do not follow these data sets.
             ds = sentFuncion.Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", EmpCodigo, "PRIORIDAD")
             TextBox12.DataBindings.Add(New Binding("Text", ds, "Table.CODIVA"))
-            dsRec = sentiva.DsRecorrerDescripcion(Val(Me.TextBox12.Text), EmpCodigo)
+            dsRec = sentiva.DsRecorrerDescripcion2(Val(Me.TextBox12.Text), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", dsRec, "Table.PORCENTAJEIVA"))
             Me.TxtMoneda22.DataBindings.Clear()
             Me.TxtMoneda22.TextoSQL(Me.TxtMoneda22.Text)

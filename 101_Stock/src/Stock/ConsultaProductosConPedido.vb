@@ -329,7 +329,7 @@ Partial Public Class ConsultaProductosConPedido
             Me.TextBox12.DataBindings.Add(New Binding("Text", ds, "Table.CODIVA"))
 
             ' Val returns 0 for an empty or non-numeric code.
-            dsiva = sentiva.DsRecorrerDescripcion(Val(Me.TextBox12.Text), EmpCodigo)
+            dsiva = sentiva.DsRecorrerDescripcion2(Val(Me.TextBox12.Text), EmpCodigo)
             Me.TxtMoneda22.DataBindings.Add(New Binding("Text", dsiva, "Table.PORCENTAJEIVA"))
 
             ' The binding is used only to copy the percentage into the box. Clearing it keeps the

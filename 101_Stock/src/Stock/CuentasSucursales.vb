@@ -279,7 +279,7 @@ Partial Public Class CuentasSucursales
 
             dsIVA = sentFuncion.Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", EmpCodigo, "PRIORIDAD")
             TextBox12.DataBindings.Add(New Binding("Text", dsIVA, "Table.CODIVA"))
-            dsRecorrerIVA = sentiva.DsRecorrerDescripcion(CLng(Val(TextBox12.Text)), EmpCodigo)
+            dsRecorrerIVA = sentiva.DsRecorrerDescripcion2(CLng(Val(TextBox12.Text)), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", dsRecorrerIVA, "Table.PORCENTAJEIVA"))
             TxtMoneda22.DataBindings.Clear()
             TxtMoneda22.TextoSQL(TxtMoneda22.Text)
