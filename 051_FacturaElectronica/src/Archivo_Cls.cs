@@ -17,7 +17,7 @@ namespace FacturaElectronica
                 try
                 {
                     // Construir la URL de tu API con el parámetro
-                    string apiUrl = "http://203.0.113.10:3503/api/Consultas/Factura";
+                    string apiUrl = Properties.Settings.Default.FacturaElectronica_ConsultasFactura;
                     // The code is appended to the query string unencoded, so characters like & or
                     // # in codventa change the request.
                     string parametro = codventa;
