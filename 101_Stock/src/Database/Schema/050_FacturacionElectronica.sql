@@ -129,7 +129,8 @@ CREATE TABLE VENTASDETALLE (
 GO
 
 -- A sale's invoice. NUMVENTA is establishment (3), point of issue (3) and number (7); a customer's
--- RUC carries its check digit after a dash; the condition is 1 cash, 2 credit.
+-- RUC carries its check digit after a dash, and goes so to the service, which checks it; the condition
+-- is 1 cash, 2 credit.
 CREATE VIEW VISTA_CABECERA_VENTA_DE AS
 SELECT V.CODVENTA,
     CAST(SUBSTRING(V.NUMVENTA, 1, 3) AS INT) AS establecimientoCodigo,
@@ -142,7 +143,7 @@ SELECT V.CODVENTA,
     CASE WHEN LEN(RTRIM(ISNULL(C.RUC, ''))) > 0 THEN 1 ELSE 2 END AS naturalezaReceptorCodigo,
     1 AS tipoOperacionCodigo,
     'PRY' AS paisReceptorCodigo,
-    CASE WHEN CHARINDEX('-', ISNULL(C.RUC, '')) > 0 THEN SUBSTRING(C.RUC, 1, CHARINDEX('-', C.RUC) - 1) END AS rucReceptor,
+    CASE WHEN LEN(RTRIM(ISNULL(C.RUC, ''))) > 0 THEN RTRIM(C.RUC) END AS rucReceptor,
     RTRIM(C.APELLIDO) + ' ' + RTRIM(C.NOMBRE) AS razonSocialReceptor,
     RTRIM(C.DIRECCION) AS direccionReceptor,
     RTRIM(C.TELEFONO) AS telefonoReceptor,
