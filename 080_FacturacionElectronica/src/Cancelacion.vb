@@ -7,7 +7,7 @@ Imports Newtonsoft.Json
 ''' document's answer table (ESTADOSET_ANULADO), and the nomination of its receiver. With the
 ''' service down the event fails and the message says why.
 ''' </summary>
-Public Class Cancelacion
+Partial Public Class Cancelacion
 
     Public Const EventoCancelacion As Integer = 1
     Public Const EventoInutilizacion As Integer = 2

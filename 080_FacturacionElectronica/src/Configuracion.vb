@@ -10,7 +10,7 @@ End Enum
 ''' What every electronic document shares: the data source, the helpers, the tables of each kind of
 ''' document, the web service's settings (CONFIGURACIONDE) and the mail account that the start loads.
 ''' </summary>
-Public Class Configuracion
+Partial Public Class Configuracion
 
     ''' <summary>Mail account the documents are sent to the customers with; Principal loads it at the start.</summary>
     Public Shared ConfiguracionCorreo As New Emailer.ConfiguracionCorreo

@@ -50,7 +50,7 @@ Namespace Global.FnFE
     ''' <summary>
     ''' Where the electronic documents read their data and write the tax authority's answers.
     ''' </summary>
-    Public Interface IDataSource
+    Partial Public Interface IDataSource
         Function DsDocumentoElectronicoVenta(ByVal codigo As Long) As DataSet
         Function DsDocumentoElectronicoDevolucion(ByVal codigo As Long) As DataSet
         Function DsDocumentoElectronicoNotaDebito(ByVal codigo As Long) As DataSet
@@ -74,7 +74,7 @@ Namespace Global.FnFE
     ''' by the document's code), the settings of CONFIGURACIONDE and the answer tables named by each
     ''' document's DatosTabla (VENTASDE, DEVOLUCIONDE ...).
     ''' </summary>
-    Public Class MSSQL_DataSourceImp
+    Partial Public Class MSSQL_DataSourceImp
         Implements IDataSource
 
         ''' <summary>

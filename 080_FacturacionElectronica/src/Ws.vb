@@ -7,7 +7,7 @@ Imports RestSharp
 ''' CONFIGURACIONDE.URL (a setting) and the paths that the settings give each request. With the
 ''' service down a request comes back without a status, as a failed send.
 ''' </summary>
-Public Class Ws
+Partial Public Class Ws
 
     ''' <summary>A header of the request, such as X-INSIFEN-EMISOR-ID with the emitting establishment.</summary>
     Public Class Header

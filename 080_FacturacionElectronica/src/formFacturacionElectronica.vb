@@ -127,7 +127,7 @@ Public Class formFacturacionElectronica
             AbreForm(clientes)
             ' After the screen, the navigation and edit buttons of the form are given the user's
             ' module permissions. False means the user has no permission for this module.
-            With Configuracion
+            With New Configuracion
                 Dim res_permisos As Boolean = .dSource.Otorgarpermisos_sin_reporte(
               .ModuloCodigo, .NumSistemas, CLng(.UsuCodigo),
               "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO",
@@ -540,7 +540,7 @@ Public Class formFacturacionElectronica
                 ' updated or not updated.
                 If Not dt.Rows(i)("CDC") = 0 Then
                     Dim cdc As String = CStr(dt.Rows(i)("CDC"))
-                    Dim respuesta As EsquemasVarios.ConsultaCDCAUT = Await New Ws().ConsultaCDCAUTOMATICO(cdc)
+                    Dim respuesta As EsquemasVarios.ConsultaCDC = Await New Ws().ConsultaCDCAUTOMATICO(cdc)
 
                     If respuesta IsNot Nothing Then
                         Dim protocolo As String = ""

@@ -195,7 +195,7 @@ Partial Public Class ConsultarLote
                 ' A new ProcesarDE is created for each batch, so no state from one batch carries
                 ' over to the next.
                 Dim fc As New FacturacionElectronica.ProcesarDE(EmpCodigo, Nothing)
-                fc.ActualizarPorLotes(dtlote.Rows(i).Item("NROLOTE"), New Funcion.DatosTabla("VENTAS", "CODVENTA", "NUMVENTA", 1))
+                fc.ActualizarPorLotes(dtlote.Rows(i).Item("NROLOTE"), New Funcion.DatosTabla(datosTabla.nombreTabla, datosTabla.campoCodigo, datosTabla.campoNumero, datosTabla.codComprobanteSet))
             Next
         End If
     End Sub
