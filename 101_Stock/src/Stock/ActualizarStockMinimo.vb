@@ -171,6 +171,11 @@ Partial Public Class ActualizarStockMinimo
         End If
     End Sub
 
+    ''' <summary>Shows the preview of the minimum stocks that Verificar would write, only to be read.</summary>
+    Private Sub VerConsulta()
+        frmConfirmaIntegracion.Consultar("Productos", "Stock mínimo a actualizar", dt)
+    End Sub
+
     Private Sub cmdSalir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSalir.Click
         Me.Close()
     End Sub

@@ -341,7 +341,7 @@ Partial Public Class AgregarEmpresa
             If (mode.Desempresa <> "" AndAlso mode.Ruc <> "" AndAlso mode.Enlace <> "" AndAlso mode.Numempresa <> "" AndAlso mode.Logo IsNot Nothing AndAlso mode.Logo.Length <> 0) Then
                 Dim httpClient As New System.Net.Http.HttpClient()
                 ' 360 seconds, i.e. six minutes before the call gives up.
-                httpClient.Timeout = JalvoTec.FromSeconds(360)
+                httpClient.Timeout = TimeSpan.FromSeconds(360)
                 Dim cancellationToken As CancellationToken = cts.Token
                 ' Declared As Object, so InsertarEmpresaAsync is bound at run time. A wrong name
                 ' or argument type shows up as an exception caught below.

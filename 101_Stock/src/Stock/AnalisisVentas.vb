@@ -118,7 +118,7 @@ Partial Public Class AnalisisVentas
     Private Sub Salir(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         Dim KeyAscii As Short = CType(Asc(e.KeyChar), Short)
         '--27: Salir (ALT + F4 )
-        If KeyAscii = vbKeyEscape Then
+        If KeyAscii = Keys.Escape Then
             Me.Close()
         End If
     End Sub

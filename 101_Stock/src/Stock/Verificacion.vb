@@ -404,15 +404,7 @@ Partial Public Class Verificacion
     ''' Shows the differences of the last preview in the confirmation grid, only to be read.
     ''' </summary>
     Private Sub VerConsulta()
-        Dim consulta As New frmConfirmaIntegracion
-        consulta.Text = "Productos"
-        consulta.lblAtencion.Text = "Productos con diferencias de stock"
-        consulta.dgSaldo.CaptionText = "Productos"
-        consulta.MakeStyleSaldo()
-        consulta.dgSaldo.DataSource = dt
-        consulta.cmdCancelar.Visible = False
-        consulta.ShowDialog()
-        consulta.Dispose()
+        frmConfirmaIntegracion.Consultar("Productos", "Productos con diferencias de stock", dt)
     End Sub
 
     Private Sub cmdConsulta_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdConsulta.Click

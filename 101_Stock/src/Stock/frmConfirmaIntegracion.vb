@@ -12,5 +12,18 @@ Partial Public Class frmConfirmaIntegracion
         dgSaldo.PreferredColumnWidth = 120
     End Sub
 
+    ''' <summary>Shows the rows of a process's preview, only to be read, under its title and notice.</summary>
+    Public Shared Sub Consultar(ByVal titulo As String, ByVal atencion As String, ByVal filas As DataTable)
+        Dim consulta As New frmConfirmaIntegracion
+        consulta.Text = titulo
+        consulta.lblAtencion.Text = atencion
+        consulta.dgSaldo.CaptionText = titulo
+        consulta.MakeStyleSaldo()
+        consulta.dgSaldo.DataSource = filas
+        consulta.cmdCancelar.Visible = False
+        consulta.ShowDialog()
+        consulta.Dispose()
+    End Sub
+
 End Class
 End Namespace

@@ -199,7 +199,7 @@ Partial Public Class frmPedidoNoCubierto
 
 #Region "DET PEDIDO NO CUBIERTO "
     Private dt As New DataTable
-    Private objVentas As New SentVentas.Ventas
+    Private objVentas As New SentVentasAut.Form1
     Private Lin As Integer
     Private CodPedido As Int64
     Private CodProducto As Int64

@@ -92,6 +92,10 @@ Partial Public Class frmPedidosPorDia
 
     End Sub
 
+    Private Sub btnMostrar_Click(sender As System.Object, e As System.EventArgs) Handles btnMostrar.Click
+        ActualizarInformacion()
+    End Sub
+
     Private Sub btnLimpiar_Click(sender As System.Object, e As System.EventArgs) Handles btnLimpiar.Click
         Limpiar()
     End Sub

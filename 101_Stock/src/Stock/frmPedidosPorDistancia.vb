@@ -119,6 +119,11 @@ Partial Public Class frmPedidosPorDistancia
 
     End Sub
 
+    ''' <summary>Mostrar lists the orders of the range again (Sub New wires it).</summary>
+    Private Sub btnMostrar_Click(sender As Object, e As EventArgs)
+        ActualizarInformacion()
+    End Sub
+
     Private Sub btnLimpiar_Click(sender As Object, e As EventArgs) Handles btnLimpiar.Click
         Limpiar()
     End Sub

@@ -11,7 +11,7 @@ Partial Public Class frmPresupuestoVenta
     Inherits System.Windows.Forms.Form
 
     Dim sentFuncion As New Funcion.Funcion
-    Dim sentVentas As New SentVentas.Ventas
+    Dim sentVentas As New sentVentasDistribuidora.VentasDistribuidora
 
     ''' <summary>
     ''' Styles only the direct children of elControl, not controls nested inside them. Types are
