@@ -73,6 +73,177 @@ Partial Public Class Informes
             "LEFT JOIN TRANFERENCIA T ON T.CODTRANSFERENCIA = E.CODTRANSFERENCIA LEFT JOIN AJUSTE A ON A.CODAJUSTE = E.CODAJUSTE", "@CODIGO", codigo)
     End Function
 
+    ''' <summary>
+    ''' Control de Carga de Orden de Transferencias: the lines of the transfer orders (TRA, the branch
+    ''' that sends SO and the one that receives SD, T; condiciones on them) at their cost in the report
+    ''' currency, under the columns of the transfers' control listing.
+    ''' </summary>
+    Public Function InfControlCargaOrdenTransferencia(ByVal moneda As Object, ByVal desMoneda As String, ByVal cotizacion As String, ByVal decimales As Integer, ByVal fechaDesde As String,
+                                                      ByVal fechaHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal condiciones As String) As DataSet
+        Dim costo As String = EnMoneda("ISNULL(D.COSTO, 0)", "TRA")
+        Return LlenarInforme("ControlCargaTransferencias", "SELECT SO.NUMSUCURSAL, RTRIM(SO.DESSUCURSAL) AS DESSUCURSAL, SD.NUMSUCURSAL AS NUMSUCURSALDESTINO, RTRIM(SD.DESSUCURSAL) AS DESSUCURSALDESTINO, " &
+            "ISNULL(RTRIM(T.DESCOMPROBANTE), '') AS TIPOCOMPROBANTE, RTRIM(TRA.NUMORDEN) AS NROTRANSFERENCIA, CONVERT(VARCHAR(10), TRA.FECHA, 103) AS FECHATRANSFERENCIA, " &
+            "RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, D.CANTIDAD, " & costo & " AS COSTO, D.CANTIDAD * " & costo & " AS TOTAL " &
+            "FROM ORDENTRANSFERENCIA TRA INNER JOIN ORDENTRANSFERDETALLE D ON D.CODORDENTRANSFER = TRA.CODORDENTRANSFER INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL SO ON SO.CODSUCURSAL = TRA.CODSUCURSAL LEFT JOIN SUCURSAL SD ON SD.CODSUCURSAL = TRA.SUCURSALDESTINATARIO " &
+            "LEFT JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = TRA.CODCOMPROBANTE WHERE TRA.CODEMPRESA = @EMPRESA " & condiciones &
+            " ORDER BY SO.NUMSUCURSAL, TRA.FECHA, TRA.NUMORDEN",
+            ConMoneda(moneda, cotizacion, decimales, "MONEDA", desMoneda, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta))
+    End Function
+
+    ''' <summary>
+    ''' Órdenes de Transferencia Pendientes: the lines of the orders of the company codEmpresa (OT, from S
+    ''' to SD; Condicion on them) whose quantity the transfers made from them (ORDENESTRANFERENCIAS) have
+    ''' not covered yet.
+    ''' </summary>
+    Public Function infOrdenTransferenciaPendiente(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desDestinoDesde As String, ByVal desDestinoHasta As String,
+                                                   ByVal ordenDesde As String, ByVal ordenHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicion As String,
+                                                   ByVal codEmpresa As Long, ByVal ruta As String, ByVal desEmpresa As String) As DataSet
+        Return LlenarInforme("OrdenTransferenciaPendiente", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, SD.NUMSUCURSAL AS NUMSUCURSALDESTINO, RTRIM(SD.DESSUCURSAL) AS DESSUCURSALDESTINO, " &
+            "RTRIM(OT.NUMORDEN) AS NUMORDEN, CONVERT(VARCHAR(10), OT.FECHA, 103) AS FECHA, RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, D.CANTIDAD, " &
+            "ISNULL((SELECT SUM(OE.CANTIDAD) FROM ORDENESTRANFERENCIAS OE WHERE OE.CODORDENTRANSFER = OT.CODORDENTRANSFER AND OE.CODPRODUCTO = D.CODPRODUCTO), 0) AS TRANSFERIDO, " &
+            "D.CANTIDAD - ISNULL((SELECT SUM(OE.CANTIDAD) FROM ORDENESTRANFERENCIAS OE WHERE OE.CODORDENTRANSFER = OT.CODORDENTRANSFER AND OE.CODPRODUCTO = D.CODPRODUCTO), 0) AS PENDIENTE, @DESEMPRESA AS EMPRESA " &
+            "FROM ORDENTRANSFERENCIA OT INNER JOIN ORDENTRANSFERDETALLE D ON D.CODORDENTRANSFER = OT.CODORDENTRANSFER INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = OT.CODSUCURSAL LEFT JOIN SUCURSAL SD ON SD.CODSUCURSAL = OT.SUCURSALDESTINATARIO " &
+            "WHERE OT.CODEMPRESA = @CODEMPRESA " & condicion & " AND D.CANTIDAD > ISNULL((SELECT SUM(OE.CANTIDAD) FROM ORDENESTRANFERENCIAS OE " &
+            "WHERE OE.CODORDENTRANSFER = OT.CODORDENTRANSFER AND OE.CODPRODUCTO = D.CODPRODUCTO), 0) ORDER BY S.NUMSUCURSAL, OT.NUMORDEN",
+            "@CODEMPRESA", codEmpresa, "@DESEMPRESA", desEmpresa, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDEDESTINO", desDestinoDesde, "HASTADESTINO", desDestinoHasta,
+            "DESDEORDEN", ordenDesde, "HASTAORDEN", ordenHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Control de Carga de ExtraMuro: the outreach days (A, EXTRAMURO; condiciones on A, S, the
+    ''' technician T and the doctor M) with their patients (EXTRAMURODETALLE); resumido 1 one row a day.
+    ''' </summary>
+    Public Function infControlCargaExtraMuro(ByVal sucursalDesde As String, ByVal desSucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalHasta As String,
+                                             ByVal tecnicoDesde As String, ByVal desTecnicoDesde As String, ByVal tecnicoHasta As String, ByVal desTecnicoHasta As String,
+                                             ByVal extraMuroDesde As String, ByVal extraMuroHasta As String, ByVal desMedicoDesde As String, ByVal desMedicoHasta As String,
+                                             ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String, ByVal detalle As Byte, ByVal resumido As Byte) As DataSet
+        Dim dia As String = "S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(A.NUMEXTRAMURO) AS NUMEXTRAMURO, CONVERT(VARCHAR(10), A.FECHAEXTRAMURO, 103) AS FECHAEXTRAMURO, " &
+            "ISNULL(RTRIM(T.DESMEDICO), '') AS TECNICO, ISNULL(RTRIM(M.DESMEDICO), '') AS MEDICO"
+        Dim desde As String = "FROM EXTRAMURO A INNER JOIN SUCURSAL S ON S.CODSUCURSAL = A.CODSUCURSAL LEFT JOIN MEDICO T ON T.CODMEDICO = A.CODTECNICO " &
+            "LEFT JOIN MEDICO M ON M.CODMEDICO = A.CODMEDICO LEFT JOIN EXTRAMURODETALLE AD ON AD.CODEXTRAMURO = A.CODEXTRAMURO WHERE A.CODEMPRESA = @EMPRESA " & condiciones
+        Dim consulta As String = If(resumido = 1, "SELECT " & dia & ", COUNT(AD.CODEXTRAMURO) AS PACIENTES " & desde &
+            " GROUP BY S.NUMSUCURSAL, S.DESSUCURSAL, A.NUMEXTRAMURO, A.FECHAEXTRAMURO, T.DESMEDICO, M.DESMEDICO",
+            "SELECT " & dia & ", ISNULL(RTRIM(AD.DESCRIPCIONCLIENTE), '') AS PACIENTE, ISNULL(RTRIM(AD.NUMCEDULA), '') AS NUMCEDULA, CONVERT(VARCHAR(10), AD.FECHASERVICIO, 103) AS FECHASERVICIO " & desde)
+        Return LlenarInforme("ControlCargaExtraMuro", consulta & " ORDER BY S.NUMSUCURSAL, NUMEXTRAMURO", "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+            "DESDETECNICO", desTecnicoDesde, "HASTATECNICO", desTecnicoHasta, "DESDEMEDICO", desMedicoDesde, "HASTAMEDICO", desMedicoHasta,
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "TITULO", detalle)
+    End Function
+
+    ''' <summary>
+    ''' Control de Carga por Sucursal: the shares of the donations (D, its donor P and product PR)
+    ''' given to each branch (S, DONACIONDETALLE DD) with the seller of the user that loaded them (VEN);
+    ''' condiciones on those aliases; titulo 1 repeats the title on every page.
+    ''' </summary>
+    Public Function infControlCargaSucursal(ByVal moneda As Object, ByVal desMoneda As String, ByVal cotizacion As String, ByVal decimales As Integer,
+                                            ByVal sucursalDesde As String, ByVal desSucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalHasta As String,
+                                            ByVal proveedorDesde As String, ByVal desProveedorDesde As String, ByVal proveedorHasta As String, ByVal desProveedorHasta As String,
+                                            ByVal donacionDesde As String, ByVal donacionHasta As String, ByVal productoDesde As String, ByVal desProductoDesde As String,
+                                            ByVal productoHasta As String, ByVal desProductoHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                            ByVal condiciones As String, ByVal titulo As Byte, ByVal resumenLineal As Byte) As DataSet
+        Return LlenarInforme("ControlCargaSucursal", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(D.NUMDONACION) AS NUMDONACION, CONVERT(VARCHAR(10), D.FECHAEMISION, 103) AS FECHAEMISION, " &
+            "RTRIM(P.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, '')) AS DONANTE, ISNULL(RTRIM(PR.DESPRODUCTO), '') AS PRODUCTO, " &
+            "ISNULL(RTRIM(VEN.DESVENDEDOR), '') AS VENDEDOR, ROUND(ISNULL(DD.MONTO, 0), @DECIMALES) AS MONTO, ROUND(ISNULL(DD.MONTODISPONIBLE, 0), @DECIMALES) AS DISPONIBLE, " &
+            "ROUND(ISNULL(DD.MONTOUTILIZADO, 0), @DECIMALES) AS UTILIZADO " & Donaciones() & condiciones & " ORDER BY S.NUMSUCURSAL, D.NUMDONACION",
+            ConMoneda(moneda, cotizacion, decimales, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+                      "DESDEPROVEEDOR", desProveedorDesde, "HASTAPROVEEDOR", desProveedorHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "TITULO", titulo))
+    End Function
+
+    ''' <summary>
+    ''' Control de Carga por Donación, summed: one row a donation (D, donor P, product PR; condiciones
+    ''' on them and on the branches S of its shares) with its total, what is left and what is used.
+    ''' </summary>
+    Public Function infControlCargaDonacion(ByVal moneda As Object, ByVal desMoneda As String, ByVal cotizacion As String, ByVal decimales As Integer,
+                                            ByVal sucursalDesde As String, ByVal desSucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalHasta As String,
+                                            ByVal proveedorDesde As String, ByVal desProveedorDesde As String, ByVal proveedorHasta As String, ByVal desProveedorHasta As String,
+                                            ByVal donacionDesde As String, ByVal donacionHasta As String, ByVal productoDesde As String, ByVal desProductoDesde As String,
+                                            ByVal productoHasta As String, ByVal desProductoHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                            ByVal condiciones As String, ByVal reportado As Byte, ByVal opcion As Byte) As DataSet
+        Return LlenarInforme("ControlCargaDonacion", "SELECT RTRIM(D.NUMDONACION) AS NUMDONACION, CONVERT(VARCHAR(10), D.FECHAEMISION, 103) AS FECHAEMISION, CONVERT(VARCHAR(10), D.FECHAVCTO, 103) AS FECHAVCTO, " &
+            "RTRIM(P.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, '')) AS DONANTE, ISNULL(RTRIM(PR.DESPRODUCTO), '') AS PRODUCTO, " &
+            "ROUND(SUM(ISNULL(DD.MONTO, 0)), @DECIMALES) AS MONTO, ROUND(SUM(ISNULL(DD.MONTODISPONIBLE, 0)), @DECIMALES) AS DISPONIBLE, ROUND(SUM(ISNULL(DD.MONTOUTILIZADO, 0)), @DECIMALES) AS UTILIZADO " &
+            Donaciones() & condiciones & " GROUP BY D.NUMDONACION, D.FECHAEMISION, D.FECHAVCTO, P.NUMPROVEEDOR, P.APELLIDO, P.NOMBRE, PR.DESPRODUCTO ORDER BY NUMDONACION",
+            ConMoneda(moneda, cotizacion, decimales, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+                      "DESDEPROVEEDOR", desProveedorDesde, "HASTAPROVEEDOR", desProveedorHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "TITULO", reportado))
+    End Function
+
+    ''' <summary>Control de Carga por Donación, in detail: each share of a donation given to a branch, with its validity.</summary>
+    Public Function infControlCargaDonacionDetalle(ByVal moneda As Object, ByVal desMoneda As String, ByVal cotizacion As String, ByVal decimales As Integer,
+                                                   ByVal sucursalDesde As String, ByVal desSucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalHasta As String,
+                                                   ByVal proveedorDesde As String, ByVal desProveedorDesde As String, ByVal proveedorHasta As String, ByVal desProveedorHasta As String,
+                                                   ByVal donacionDesde As String, ByVal donacionHasta As String, ByVal productoDesde As String, ByVal desProductoDesde As String,
+                                                   ByVal productoHasta As String, ByVal desProductoHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                   ByVal condiciones As String, ByVal reportado As Byte, ByVal opcion As Byte) As DataSet
+        Return LlenarInforme("ControlCargaDonacionDetalle", "SELECT RTRIM(D.NUMDONACION) AS NUMDONACION, CONVERT(VARCHAR(10), D.FECHAEMISION, 103) AS FECHAEMISION, " &
+            "RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, '')) AS DONANTE, S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(PR.DESPRODUCTO), '') AS PRODUCTO, " &
+            "CONVERT(VARCHAR(10), DD.INICIOVALIDEZ, 103) AS INICIOVALIDEZ, CONVERT(VARCHAR(10), DD.FINVALIDEZ, 103) AS FINVALIDEZ, ROUND(ISNULL(DD.MONTO, 0), @DECIMALES) AS MONTO, " &
+            "ROUND(ISNULL(DD.MONTODISPONIBLE, 0), @DECIMALES) AS DISPONIBLE, ROUND(ISNULL(DD.MONTOUTILIZADO, 0), @DECIMALES) AS UTILIZADO " &
+            Donaciones() & condiciones & " ORDER BY NUMDONACION, DD.LINEANUMERO",
+            ConMoneda(moneda, cotizacion, decimales, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+                      "DESDEPROVEEDOR", desProveedorDesde, "HASTAPROVEEDOR", desProveedorHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "TITULO", reportado))
+    End Function
+
+    ''' <summary>The donations (D) and their shares by branch (DD, S), donor (P), product (PR) and the seller (VEN) of the user that loaded them.</summary>
+    Private Shared Function Donaciones() As String
+        Return "FROM DONACION D INNER JOIN DONACIONDETALLE DD ON DD.CODDONACION = D.CODDONACION INNER JOIN SUCURSAL S ON S.CODSUCURSAL = DD.CODSUCURSAL " &
+            "INNER JOIN PROVEEDOR P ON P.CODPROVEEDOR = D.CODPROVEEDOR LEFT JOIN PRODUCTOS PR ON PR.CODPRODUCTO = ISNULL(DD.CODPRODUCTO, D.CODPRODUCTO) " &
+            "LEFT JOIN VENDEDOR VEN ON VEN.CODUSUARIO = D.CODUSUARIO AND VEN.CODEMPRESA = D.CODEMPRESA WHERE D.CODEMPRESA = @EMPRESA "
+    End Function
+
+    ''' <summary>
+    ''' Control de Ingreso de Productos Terminados: the purchase lines that enter the production of a
+    ''' manufacturing order (CD.ORDENFABRICACION; C, CD and S in condiciones), one a line with detalle,
+    ''' else summed by branch and product.
+    ''' </summary>
+    Public Function InfControlIngresoProductoTerminado(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                       ByVal condiciones As String, ByVal detalle As Boolean) As DataSet
+        Dim desde As String = "FROM COMPRAS C INNER JOIN COMPRASDETALLE CD ON CD.CODCOMPRA = C.CODCOMPRA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = CD.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL WHERE C.CODEMPRESA = @EMPRESA AND ISNULL(CD.ORDENFABRICACION, '') <> '' " & condiciones
+        Dim consulta As String = If(detalle,
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(C.NUMCOMPRA) AS NUMERO, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS FECHA, RTRIM(CD.ORDENFABRICACION) AS ORDENFABRICACION, " &
+            "RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, CD.CANTIDADCOMPRA AS CANTIDAD, CD.COSTOUNITARIO AS COSTO, CD.CANTIDADCOMPRA * CD.COSTOUNITARIO AS TOTAL " & desde &
+            " ORDER BY S.NUMSUCURSAL, C.FECHACOMPRA, C.NUMCOMPRA",
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, SUM(CD.CANTIDADCOMPRA) AS CANTIDAD, " &
+            "SUM(CD.CANTIDADCOMPRA * CD.COSTOUNITARIO) AS TOTAL " & desde & " GROUP BY S.NUMSUCURSAL, S.DESSUCURSAL, P.CODIGOBARRA, P.DESPRODUCTO ORDER BY S.NUMSUCURSAL, CODIGO")
+        Return LlenarInforme("ControlIngresoProductoTerminado", consulta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Control de Carga de Tarjetas: the card coupons taken in payment of the sales (CT, the sale V,
+    ''' its branch S, the card T and its processor's customer C; PCT the payment that settled them),
+    ''' estado 1 those paid, 0 those pending, any other all of them.
+    ''' </summary>
+    Public Function InfControlTarjeta(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                      ByVal condiciones As String, ByVal estado As Integer) As DataSet
+        Return LlenarInforme("ControlTarjeta", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(T.NUMTIPOTARJE) AS NUMTARJETA, RTRIM(T.DESTARJETA) AS DESTARJETA, " &
+            "RTRIM(V.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, RTRIM(CT.NUMTARJETA) AS CUPON, CT.IMPORTE, " &
+            "CASE WHEN ISNULL(CT.ESTADO, 0) = 1 THEN 'COBRADO' ELSE 'PENDIENTE' END AS ESTADO, CONVERT(VARCHAR(10), PCT.FECHAPAGO, 103) AS FECHAPAGO " &
+            "FROM CAJATARJETAS CT INNER JOIN CAJAFACTURASCOBRADAS CFC ON CFC.CODINGRESO = CT.CODINGRESO INNER JOIN VENTAS V ON V.CODVENTA = CFC.CODVENTA " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL INNER JOIN TIPOTARJETA T ON T.CODTARJETA = CT.CODTARJETA LEFT JOIN CLIENTES C ON C.CODCLIENTE = T.CODCLIENTE " &
+            "LEFT JOIN PAGOCAJATARJETAS PCT ON PCT.CODPAGOCAJATARJETAS = CT.CODPAGOCAJATARJETAS " &
+            "WHERE V.CODEMPRESA = @EMPRESA " & If(estado = 0 OrElse estado = 1, "AND ISNULL(CT.ESTADO, 0) = @ESTADO ", "") & condiciones & " ORDER BY S.NUMSUCURSAL, V.FECHAVENTA, CT.NUMTARJETA",
+            "@ESTADO", estado, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Comisión de Tarjetas de Crédito: the card payments settled (PT, PAGOCAJATARJETAS; its branch S,
+    ''' condiciones on their dates) with the commission, its VAT and the withholding, one a payment with
+    ''' detalle, else summed by branch and month.
+    ''' </summary>
+    Public Function InfComisionTarjeta(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                       ByVal condiciones As String, ByVal detalle As Boolean) As DataSet
+        Dim importes As String = "PT.IMPORTETOTAL, PT.IMPORTECOMISION, PT.IVACOMISION, PT.IMPORTERENTA, PT.IVARENTA"
+        Dim desde As String = "FROM PAGOCAJATARJETAS PT INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PT.CODSUCURSAL WHERE PT.CODEMPRESA = @EMPRESA " & condiciones
+        Dim consulta As String = If(detalle,
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, CONVERT(VARCHAR(10), PT.FECHAPAGO, 103) AS FECHAPAGO, RTRIM(ISNULL(PT.NUMCUENTA, '')) AS NUMCUENTA, " & importes & " " & desde &
+            " ORDER BY S.NUMSUCURSAL, PT.FECHAPAGO",
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, YEAR(PT.FECHAPAGO) AS ANIO, MONTH(PT.FECHAPAGO) AS MES, SUM(PT.IMPORTETOTAL) AS IMPORTETOTAL, " &
+            "SUM(PT.IMPORTECOMISION) AS IMPORTECOMISION, SUM(PT.IVACOMISION) AS IVACOMISION, SUM(PT.IMPORTERENTA) AS IMPORTERENTA, SUM(PT.IVARENTA) AS IVARENTA " & desde &
+            " GROUP BY S.NUMSUCURSAL, S.DESSUCURSAL, YEAR(PT.FECHAPAGO), MONTH(PT.FECHAPAGO) ORDER BY S.NUMSUCURSAL, ANIO, MES")
+        Return LlenarInforme("ComisionTarjeta", consulta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
     ''' <summary>A date typed on a screen (dd/mm/yyyy) as a date for a parameter; DBNull when it is empty.</summary>
     Private Shared Function Fecha(ByVal texto As String) As Object
         Dim valor As Date

@@ -17,13 +17,7 @@ Partial Public Class ConsultaResumenVentaCliente
         Next
         Dim ds As New DataSet
         ds.Tables.Add(totales)
-        Ver = New VerInformes
-        reporte = New infResumenVentaCliente
-        reporte.SetDataSource(ds)
-        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
-        Ver.MyCrystalReportViewer1.ReportSource = reporte
-        Ver.WindowState = FormWindowState.Maximized
-        Ver.Show()
+        MostrarInforme(New infResumenVentaCliente, ds)
     End Sub
 
 End Class

@@ -786,8 +786,8 @@ Partial Public Class ControlCargaDonacion
         End If
 
         If TextBox9.Text.Length <> 0 And TextBox10.Text.Length <> 0 Then
-            condiciones = condiciones + "AND PR.CODIGOBARRA >= '" + Comillas(TextBox9.Text) + "' AND M.CODIGOBARRA <= '" + Comillas(TextBox10.Text) + "' "
-            condicionesresumen = condicionesresumen + "AND PR.CODIGOBARRA >= '" + Comillas(TextBox9.Text) + "' AND M.CODIGOBARRA <= '" + Comillas(TextBox10.Text) + "' "
+            condiciones = condiciones + "AND PR.CODIGOBARRA >= '" + Comillas(TextBox9.Text) + "' AND PR.CODIGOBARRA <= '" + Comillas(TextBox10.Text) + "' "
+            condicionesresumen = condicionesresumen + "AND PR.CODIGOBARRA >= '" + Comillas(TextBox9.Text) + "' AND PR.CODIGOBARRA <= '" + Comillas(TextBox10.Text) + "' "
         End If
         If TextBox9.Text.Length <> 0 And TextBox10.Text.Length = 0 Then
             condiciones = condiciones + "AND PR.CODIGOBARRA >= '" + Comillas(TextBox9.Text) + "'"

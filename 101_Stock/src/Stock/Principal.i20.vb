@@ -20,5 +20,19 @@ Partial Module Principal
         FacturacionElectronica.Configuracion.config = Nothing
     End Sub
 
+    ''' <summary>
+    ''' Shows a report with its data in a new viewer, maximised and not modal, as the screens' report
+    ''' buttons do; the report stays in reporte.
+    ''' </summary>
+    Public Sub MostrarInforme(ByVal informeNuevo As CrystalDecisions.CrystalReports.Engine.ReportDocument, ByVal datos As Object)
+        Ver = New VerInformes
+        reporte = informeNuevo
+        reporte.SetDataSource(datos)
+        Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+        Ver.MyCrystalReportViewer1.ReportSource = reporte
+        Ver.WindowState = FormWindowState.Maximized
+        Ver.Show()
+    End Sub
+
 End Module
 End Namespace
