@@ -991,4 +991,186 @@ Public Class Inventario
         End Try
     End Function
 
+    ''' <summary>
+    ''' Undoes a general close (TIPOINVENTARIO 1). fechaInventarioAnterior must be the previous
+    ''' general close date. CANTIDAD is not touched.
+    ''' </summary>
+    Public Function EliminarCierre(ByVal codSucursal As Long, ByVal fechaInventarioActual As String, ByVal fechaInventarioAnterior As String, ByVal CODEMPRESA As Long, ByVal CODUSUARIO As Long) As Boolean
+        ser.Abrir(sqlc)
+        myTrans = sqlc.BeginTransaction(IsolationLevel.ReadCommitted, "EliminarCierreInventario")
+        cmd.Connection = sqlc
+        cmd.Transaction = myTrans
+
+        Try
+            cmd.Parameters.Clear()
+            cmd.Parameters.AddWithValue("@pFechaActual", If(fechaInventarioActual, ""))
+            cmd.Parameters.AddWithValue("@pFechaAnterior", If(fechaInventarioAnterior, ""))
+            sql = ""
+            sql = " UPDATE PRODUCTOSUCURSAL SET ULTIMOINVENTARIO = CAST(@pFechaAnterior AS DATETIME) " & _
+                  " WHERE CODSUCURSAL = " & codSucursal & ""
+            cmd.CommandText = sql
+            cmd.ExecuteNonQuery()
+
+            sql = ""
+            ' STOCKINICIAL is rebuilt from the previous close's found quantities, or 0 when the
+            ' product was not in it. Those rows are kept, and only the current date's rows are
+            ' deleted below.
+            sql = " UPDATE PRODUCTOSUCURSAL SET STOCKINICIAL = ISNULL((SELECT SUM(CANTIDADENCONTRADA) " & _
+                  " FROM INVENTARIODIFERENCIA WHERE CODSUCURSAL = " & codSucursal & " AND FECHACIERRE = CAST(@pFechaAnterior AS DATETIME) " & _
+                  " AND INVENTARIODIFERENCIA.TIPOINVENTARIO = 1 " & _
+                  " AND PRODUCTOSUCURSAL.CODPRODUCTO = INVENTARIODIFERENCIA.CODPRODUCTO), 0) " & _
+                  " WHERE CODSUCURSAL = " & codSucursal & ""
+            cmd.CommandText = sql
+            cmd.ExecuteNonQuery()
+
+            sql = ""
+            ' Reopens the counts of the current date so they can be closed again.
+            sql = " UPDATE INVENTARIO SET ESTADO = 0 " & _
+                  " WHERE CODSUCURSAL = " & codSucursal & _
+                  " AND TIPOINVENTARIO = 1  " & _
+                  " AND FECHAINVENTARIO = CAST(@pFechaActual AS DATETIME) "
+            cmd.CommandText = sql
+            cmd.ExecuteNonQuery()
+
+            sql = "DELETE FROM INVENTARIODIFERENCIA " & _
+                  " WHERE CODSUCURSAL = " & codSucursal & _
+                  " AND TIPOINVENTARIO = 1 " & _
+                  " AND FECHACIERRE = CAST(@pFechaActual AS DATETIME) "
+            cmd.CommandText = sql
+            cmd.ExecuteNonQuery()
+            '****************************AUDITORIA******************************************
+            auditoria.InsertarMovimiento("Inventario", funcion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", codSucursal, CODEMPRESA), vbCrLf & "ELIMINAR CIERRE DE INVENTARIO GENERAL ", "", "", "", "", fechaInventarioActual, Now.ToShortDateString, "", "0", 0, 0, 0, 1, CODUSUARIO, CODEMPRESA, cmd)
+
+            myTrans.Commit()
+            Return True
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            Try
+                myTrans.Rollback("EliminarCierreInventario")
+            Catch exc As SqlException
+                If Not myTrans.Connection Is Nothing Then
+                    Return False
+                End If
+            End Try
+            Return False
+        Finally
+            ser.Cerrar(sqlc)
+        End Try
+
+    End Function
+
+    ''' <summary>
+    ''' Undoes a partial close (TIPOINVENTARIO 0). Every ESTADO 1 adjustment dated
+    ''' fechaInventarioActual in the branch and company is reversed, whatever created it.
+    ''' </summary>
+    Public Function EliminarCierreParcial(ByVal codSucursal As Long, ByVal fechaInventarioActual As String, ByVal fechaInventarioAnterior As String, ByVal codEmpresa As Long, ByVal CodUSUARIO As Long) As Boolean
+        ser.Abrir(sqlc)
+        myTrans = sqlc.BeginTransaction(IsolationLevel.ReadCommitted, "EliminarCierreInvParcial")
+        cmd.Connection = sqlc
+        cmd.Transaction = myTrans
+
+        Dim i As Integer
+        Dim j As Integer
+        Dim dtAjustes As New DataTable
+        Dim dtAjustesDt As New DataTable
+        dtAjustes.Rows.Clear()
+        dtAjustesDt.Rows.Clear()
+        Try
+            cmd.Parameters.Clear()
+            cmd.Parameters.AddWithValue("@pFechaActual", If(fechaInventarioActual, ""))
+            sql = ""
+            sql = " SELECT A.CODAJUSTE AS CODAJUSTE, A.TIPOAJUSTE AS TIPOAJUSTE " & _
+                  " FROM AJUSTE A " & _
+                  " WHERE A.ESTADO = 1 AND A.FECHAAJUSTE = @pFechaActual " & _
+                  " AND A.CODSUCURSAL = " & codSucursal & " " & _
+                  " AND A.CODEMPRESA = " & codEmpresa & " "
+            cmd.CommandText = sql
+            da = New SqlDataAdapter(cmd)
+            da.Fill(dtAjustes)
+            For i = 0 To dtAjustes.Rows.Count - 1
+                sql = ""
+                ' Rows.Clear keeps the columns, so each voucher's lines replace the previous
+                ' voucher's.
+                dtAjustesDt.Rows.Clear()
+                sql = " SELECT AD.CODPRODUCTO AS CODPRODUCTO, AD.CANTIDADAJUSTE AS CANTIDAD " & _
+                      " FROM AJUSTE A " & _
+                      " INNER JOIN AJUSTEDETALLE AD ON AD.CODAJUSTE = A.CODAJUSTE " & _
+                      " WHERE A.ESTADO = 1 AND A.FECHAAJUSTE = @pFechaActual " & _
+                      " AND A.CODSUCURSAL = " & codSucursal & " " & _
+                      " AND A.CODEMPRESA = " & codEmpresa & _
+                      " AND A.CODAJUSTE = " & dtAjustes.Rows(i).Item("CODAJUSTE") & " "
+                cmd.CommandText = sql
+                da = New SqlDataAdapter(cmd)
+                da.Fill(dtAjustesDt)
+                ' TIPOAJUSTE 1 added stock, so it is subtracted back. Any other value is added
+                ' back. Example: a +3 voucher turns stock 10 into 7.
+                If dtAjustes.Rows(i).Item("TIPOAJUSTE") = 1 Then
+                    For j = 0 To dtAjustesDt.Rows.Count - 1
+                        sql = ""
+                        cantidad = dtAjustesDt.Rows(j).Item("CANTIDAD")
+                        cantidad = cantidad.Replace(".", "")
+                        cantidad = cantidad.Replace(",", ".")
+                        sql = ""
+                        sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - " & cantidad & " WHERE CODSUCURSAL = " & codSucursal & " AND CODPRODUCTO = " & dtAjustesDt.Rows(j).Item("Codproducto") & ""
+                        cmd.CommandText = sql
+                        cmd.ExecuteNonQuery()
+                    Next
+                Else
+                    For j = 0 To dtAjustesDt.Rows.Count - 1
+                        sql = ""
+                        cantidad = dtAjustesDt.Rows(j).Item("CANTIDAD")
+                        cantidad = cantidad.Replace(".", "")
+                        cantidad = cantidad.Replace(",", ".")
+                        sql = ""
+                        sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + " & cantidad & " WHERE CODSUCURSAL = " & codSucursal & " AND CODPRODUCTO = " & dtAjustesDt.Rows(j).Item("Codproducto") & ""
+                        cmd.CommandText = sql
+                        cmd.ExecuteNonQuery()
+                    Next
+                End If
+                sql = ""
+                ' Details are deleted before the header.
+                sql = "DELETE FROM AJUSTEDETALLE WHERE CODAJUSTE = " & dtAjustes.Rows(i).Item("CODAJUSTE") & ""
+                cmd.CommandText = sql
+                cmd.ExecuteNonQuery()
+                sql = ""
+                sql = "DELETE FROM AJUSTE WHERE CODAJUSTE = " & dtAjustes.Rows(i).Item("CODAJUSTE") & ""
+                cmd.CommandText = sql
+                cmd.ExecuteNonQuery()
+            Next
+
+            sql = ""
+            sql = " UPDATE INVENTARIO SET ESTADO = 0 " & _
+                  " WHERE CODSUCURSAL = " & codSucursal & _
+                  " AND TIPOINVENTARIO = 0 " & _
+                  " AND FECHAINVENTARIO = CAST(@pFechaActual AS DATETIME) "
+            cmd.CommandText = sql
+            cmd.ExecuteNonQuery()
+
+            sql = "DELETE FROM INVENTARIODIFERENCIA " & _
+                  " WHERE CODSUCURSAL = " & codSucursal & _
+                  " AND TIPOINVENTARIO = 0 " & _
+                  " AND FECHACIERRE = CAST(@pFechaActual AS DATETIME) "
+            cmd.CommandText = sql
+            cmd.ExecuteNonQuery()
+            '****************************AUDITORIA******************************************
+            auditoria.InsertarMovimiento("Inventario", funcion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", codSucursal, codEmpresa), vbCrLf & "ELIMINAR CIERRE DE INVENTARIO PARCIAL ", "", "", "", "", fechaInventarioActual, Now.ToShortDateString, "", "0", 0, 0, 0, 1, CodUSUARIO, codEmpresa, cmd)
+
+            myTrans.Commit()
+            Return True
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            Try
+                myTrans.Rollback("EliminarCierreInvParcial")
+            Catch exc As SqlException
+                If Not myTrans.Connection Is Nothing Then
+                    Return False
+                End If
+            End Try
+            Return False
+        Finally
+            ser.Cerrar(sqlc)
+        End Try
+
+    End Function
+
 End Class

@@ -32,7 +32,7 @@ Public Class Ingresos
     ''' Inserta la factura creditourgida a la caja durante la apertura de la misma
     ''' </summary>
     ''' <remarks></remarks>
-    Public Function Insertar(ByVal tipoEgreso As Long, ByVal fechaIngreso As String, ByVal codMoneda As Long, ByVal cotizacion1 As String, ByVal cotizacion2 As String, ByVal importe As String, ByVal numCaja As Long, ByVal codSucursal As Long, ByVal observacion As String, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codForCobro As Long) As Boolean
+    Public Function Insertar(ByVal tipoEgreso As Long, ByVal fechaIngreso As String, ByVal codMoneda As Long, ByVal cotizacion1 As String, ByVal cotizacion2 As String, ByVal importe As String, ByVal numCaja As Long, ByVal codSucursal As Long, ByVal observacion As String, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codForCobro As Long, ByVal codApertura As Long) As Boolean
         Dim cmd As New SqlClient.SqlCommand
         cnn = New SqlClient.SqlConnection
         Dim Codigo As Long
@@ -48,7 +48,7 @@ Public Class Ingresos
             sql = "" 'Reseteo a vacio la sentencia sql
             ' TIPOINGRESO is always 1 for rows written here, which is the value DsRecorrerCodigo
             ' filters on.
-            sql = "INSERT INTO CAJAINGRESOS(CODINGRESO, TIPOINGRESO, CODTIPOEGRESO, CODUSUARIO, CODEMPRESA, NUMCAJA, CODMONEDA, COTIZACION1, COTIZACION2, IMPORTE, FECINGRESO, FECGRA, OBSERVACION, CODFORCOBRO) VALUES(" & Codigo & ", 1, " & tipoEgreso & ", " & codUsuario & ", " & codEmpresa & ", " & numCaja & ", " & codMoneda & ", @COTIZACION1, @COTIZACION2, @IMPORTE, @FECINGRESO, " & "GETDATE(), @OBSERVACION, " & codForCobro & ")"
+            sql = "INSERT INTO CAJAINGRESOS(CODINGRESO, TIPOINGRESO, CODTIPOEGRESO, CODUSUARIO, CODEMPRESA, NUMCAJA, CODMONEDA, COTIZACION1, COTIZACION2, IMPORTE, FECINGRESO, FECGRA, OBSERVACION, CODFORCOBRO, CODAPERTURA) VALUES(" & Codigo & ", 1, " & tipoEgreso & ", " & codUsuario & ", " & codEmpresa & ", " & numCaja & ", " & codMoneda & ", @COTIZACION1, @COTIZACION2, @IMPORTE, @FECINGRESO, " & "GETDATE(), @OBSERVACION, " & codForCobro & ", " & codApertura & ")"
             cmd.CommandText = sql
             ' A null argument becomes an empty string. AddWithValue with Nothing would leave the
             ' parameter without a value and the command would fail.

@@ -57,23 +57,5 @@ Partial Class ControlEnvioRemisión
     Friend WithEvents textbox10 As TextBox
     Friend WithEvents textbox11 As TextBox
     Friend WithEvents textbox12 As TextBox
-    Private components As System.ComponentModel.IContainer
-    Private Color1 As String
-    Private Color2 As String
-    Private sentFuncion As New Funcion.Funcion
-    Private canDecimales As Integer
-    Private condiciones As String
-    Private orden As String
-    Friend WithEvents cmdLimpiar As MetroFormCustomControls.CustomButton
-    Friend WithEvents Tool As System.Windows.Forms.ToolTip
-    Friend WithEvents TopLeftColor As LaMarvin.Windows.Forms.ColorPicker
-    Friend WithEvents Label1 As MetroFormCustomControls.CustomControl1
-    Friend WithEvents BottomRightColor As LaMarvin.Windows.Forms.ColorPicker
-    Friend WithEvents Label8 As MetroFormCustomControls.CustomControl1
-    Friend WithEvents cmdMostrar As MetroFormCustomControls.CustomButton
-    Friend WithEvents Fecha2 As Fecha.Fecha
-    Friend WithEvents Fecha1 As Fecha.Fecha
-    Friend WithEvents Label6 As MetroFormCustomControls.CustomControl1
-    Friend WithEvents Label11 As MetroFormCustomControls.CustomControl1
 End Class
 End Namespace

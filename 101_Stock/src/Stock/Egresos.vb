@@ -403,7 +403,7 @@ Partial Public Class Egresos
             Dim r As Integer
             r = dtCotizacion.Rows.Count() - 1
             Dim aCel As New DataGridCell(r, 0)
-            dgCotizacion.CurrentCell = aCel
+            If dgCotizacion.VisibleRowCount > 0 Then dgCotizacion.CurrentCell = aCel
         End Try
     End Sub
 

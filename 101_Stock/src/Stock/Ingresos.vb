@@ -383,7 +383,7 @@ Partial Public Class Ingresos
             ' Selects the last rate read. With three rows rowpos is 2.
             Dim rowpos As Integer = Me.dtCotizacion.Rows.Count - 1
             Dim MyCell As New DataGridCell(rowpos, 0)
-            Me.dgCotizacion.CurrentCell = MyCell
+            If dgCotizacion.VisibleRowCount > 0 Then Me.dgCotizacion.CurrentCell = MyCell
         End Try
     End Sub
     Private Sub MakeTableCotizacion()

@@ -426,6 +426,7 @@ Module Principal
                 If selectNodes.Attributes.GetNamedItem("key").Value = "Inferior" Then b = selectNodes.Attributes.GetNamedItem("value").Value
             End If
         Next
+        LeerDirActual()
     End Sub
 
     Sub ConfiguracionVenta()
