@@ -11,4 +11,15 @@ Partial Public Class Funcion
         Return CDate(valor).ToString("dd/MM/yyyy")
     End Function
 
+    ''' <summary>The mail addresses (EMAIL, EMAILSET, EMAIL2) of every customer, for the flyer's mailing.</summary>
+    Public Function ObtenerCorreostodos() As DataTable
+        Return Tabla_Parametros("SELECT ISNULL(EMAIL, '') AS EMAIL, ISNULL(EMAILSET, '') AS EMAILSET, ISNULL(EMAIL2, '') AS EMAIL2 FROM CLIENTES ORDER BY CODCLIENTE")
+    End Function
+
+    ''' <summary>The mail addresses (EMAIL, EMAILSET, EMAIL2) of the seller's customers (CODVENDEDOR).</summary>
+    Public Function ObtenerCorreos(ByVal codigo_vendedor As Object) As DataTable
+        Return Tabla_Parametros("SELECT ISNULL(EMAIL, '') AS EMAIL, ISNULL(EMAILSET, '') AS EMAILSET, ISNULL(EMAIL2, '') AS EMAIL2 FROM CLIENTES WHERE CODVENDEDOR = @VENDEDOR ORDER BY CODCLIENTE",
+                                "@VENDEDOR", Val(codigo_vendedor))
+    End Function
+
 End Class

@@ -11,7 +11,7 @@ Partial Public Class ErroresDeposito
     ''' </summary>
     Dim LineaDetalle, estadoDetalle As Long
 
-    Public sentEntrega As New EntregaMercaderia
+    Public sentEntrega As New SentEntregaMercaderiaManualDE.EntregaMercaderiaManualDE
 #End Region
 
     Private Sub _Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

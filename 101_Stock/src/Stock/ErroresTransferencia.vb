@@ -9,7 +9,7 @@ Partial Public Class ErroresTransferencia
     Public dtErrores As New DataTable("dtErrores")
     Dim LineaDetalle As Long
     Dim estadoDetalle As Long = 0
-    Public sentEntrega As New sentEntregaMercaderia.EntregaMercaderia
+    Public sentEntrega As New SentEntregaMercaderiaManualDE.EntregaMercaderiaManualDE
 
     Private Sub _Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Texto()

@@ -6,9 +6,9 @@ Namespace Stock
 Partial Public Class ImportarExcel
 
     Private ExcelFilePath As String
-    Public dtResultado As DataTable
+    Public dtResultado As Data.DataTable
     Public Event FilaAñadida(ByVal row As DataRow)
-    Public Event ProcesoFinalizado(dtResultado As DataTable)
+    Public Event ProcesoFinalizado(dtResultado As Data.DataTable)
 
     Public Sub New(ByVal excelPath As String)
         InitializeComponent()
@@ -27,7 +27,7 @@ Partial Public Class ImportarExcel
         ' Cells below are relative to UsedRange, so row 1 is the first used row, not necessarily
         ' sheet row 1.
         Dim usedRange As Range = excelWorksheet.UsedRange
-        Dim dt As New DataTable
+        Dim dt As New Data.DataTable
         Dim columnCount As Integer = usedRange.Columns.Count
         For columnIndex As Integer = 1 To columnCount
             Dim columnName As String = CType(usedRange.Cells(1, columnIndex).Value, String)

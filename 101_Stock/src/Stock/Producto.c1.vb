@@ -264,26 +264,5 @@ Partial Public Class Producto
             TxtMoneda7.TextoSQL("1")
         End If
     End Sub
-
-    ''' <summary>
-    ''' Shows the image in the Imagen window, where another can be chosen; the one it holds when it
-    ''' closes, and its file, come back.
-    ''' </summary>
-    Private Sub MostrarImagen(ByVal color1 As Color, ByVal color2 As Color, ByVal titulo1 As String, ByVal titulo2 As String, ByVal texto1 As String, ByVal texto2 As String,
-                              ByRef imagen As Image, ByRef direccion As String)
-        Using frm As New Imagen
-            frm.TopLeftColor.Color = color1
-            frm.BottomRightColor.Color = color2
-            frm.Label1.Text = titulo1
-            frm.Label2.Text = titulo2
-            frm.TextBox1.Text = texto1
-            frm.TextBox2.Text = texto2
-            frm.PictureBox1.Image = imagen
-            frm.direccionImagen = direccion
-            frm.ShowDialog()
-            imagen = frm.PictureBox1.Image
-            direccion = frm.direccionImagen
-        End Using
-    End Sub
 End Class
 End Namespace
