@@ -216,6 +216,7 @@ Partial Public Class Ventas
               "ISNULL(P.ULTIMOCOSTO,0) AS ULTIMOCOSTO, " &
               "P.PRODUCTOACTIVO, " &
               "ISNULL(P.COSTOPP,0) AS COSTOPP, " &
+              "ISNULL(P.COSTOPP,0) AS COSTOPROMEDIO, " &
               "ISNULL(TL.CODLISTA,0) AS CODLISTA, " &
               "ISNULL(RTRIM(TL.NUMLISTA),'') AS NUMLISTA, " &
               "ISNULL(RTRIM(TL.DESLISTA),'') DESLISTA, " &

@@ -230,7 +230,7 @@ Public Class DetPc
         ser = New ABD
         cnn = Me.ser.Abrir()
         Me.sql = ""
-        Me.sql = "SELECT isnull(D.ULTIMO,0) AS ULTIMO, " &
+        Me.sql = "SELECT isnull(D.ULTIMO,0) AS ULTIMO, isnull(D.RANGO1,0) AS RANGO1, isnull(D.RANGO2,0) AS RANGO2, " &
             "isnull(RTRIM(D.IMPRESORA),'') AS IMPRESORA FROM DETPC D WHERE D.codempresa = " &
             Codigo_empresa & " And D.CODSUCURSAL = " & Codigo_Sucursal & " AND D.IP = @ip" &
             " AND D.CODCOMPROBANTE = " & Codigo_comprobante & ""

@@ -141,6 +141,8 @@ from ventas v where v.codventa =" & Val(TextBox7.Tag)).Rows(0)
                 Principal.Mensaje("El registro no se ha grabado, vuelva a intentarlo", WinPopup1)
                 Exit Sub
             End If
+            ' The return's credit note: on account, or applied to the sale's balance.
+            Aplicacion()
             'Envio Automático
             EnviarComprobanteElectronico(TextBox1.Text)
             Principal.Mensaje("Registro grabado correctamente", WinPopup1)

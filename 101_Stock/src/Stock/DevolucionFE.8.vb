@@ -348,6 +348,8 @@ Partial Public Class DevolucionFE
 
             ' The plain note passes 0 here, while both applying variants pass 1.
             .TextBox12.Text = "0"
+            .cargaFormaPago()
+            .ShowDialog()
             ' Success is read only from a positive number in TextBox1 of the payment form.
             If Val(.TextBox1.Text) > 0 Then
                 .Dispose()

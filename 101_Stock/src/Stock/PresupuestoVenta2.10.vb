@@ -429,7 +429,7 @@ Partial Public Class PresupuestoVenta2
     End Function
 
     Public Sub CargarCliente()
-        Dim frm As New ClienteMostrador()
+        Dim frm As New ClienteMostradorSET()
         Dim objFuncion As New Funcion.Funcion()
         Campo_clave_tablas = 0
         frm.TextBox2.Text = TextBox2.Text

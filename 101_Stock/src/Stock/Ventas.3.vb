@@ -120,7 +120,7 @@ Namespace Stock
             If Me.Tag = 1 Then 'si esta guardar
                 rp.SetDataSource(informe.impFacturaNuevoFormato(aux, EmpCodigo, Principal.EmpDescripcion, SucCodigo, SucDescripcion, TextBox1.Text, canDecimales, cantidadLineas))
             Else
-                rp.SetDataSource(informe.impFacturaNuevoFormatoContinuo_NUEVO(aux, EmpCodigo, Principal.EmpDescripcion, SucCodigo, SucDescripcion, TextBox1.Text, canDecimales, cantidadLineas))
+                rp.SetDataSource(informe.impFacturaNuevoFormatoContinuo(aux, EmpCodigo, Principal.EmpDescripcion, SucCodigo, SucDescripcion, TextBox1.Text, canDecimales, cantidadLineas))
 
             End If
 

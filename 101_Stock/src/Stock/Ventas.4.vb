@@ -227,7 +227,7 @@ Private Sub saldocliente()
         TxtMoneda35.TextoSQL(TxtMoneda35.Text)
 
     End Sub
-Private Sub txtNumSucursal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+Private Sub txtNumSucursal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNumSucursal.KeyPress
 
         Dim vChar As Short
         Dim vPermitidos As Object
@@ -266,7 +266,7 @@ Private Sub txtNumSucursal_KeyPress(ByVal sender As Object, ByVal e As System.Wi
         If vChar = 0 Then e.Handled = True
 
     End Sub
-Private Sub txtNumSucursal_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+Private Sub txtNumSucursal_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNumSucursal.KeyDown
 
         Select Case e.KeyCode
 
@@ -279,7 +279,7 @@ Private Sub txtNumSucursal_KeyDown(ByVal sender As Object, ByVal e As System.Win
         End Select
 
     End Sub
-Private Sub txtNumSucursal_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+Private Sub txtNumSucursal_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNumSucursal.Validated
 
 
         ' Validation only runs while editing and only when something was typed.
@@ -342,7 +342,7 @@ Public Sub Configuraciones()
         Next
 
     End Sub
-Private Sub Ventas_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+Private Sub Ventas_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
 
         Dim asm As Assembly = Assembly.GetExecutingAssembly()
         Dim ap As String = asm.Location
@@ -426,7 +426,7 @@ Public Sub RecargarCantidadMadre()
         End If
 
     End Sub
-Private Sub dgDetalle_Scroll(ByVal sender As Object, ByVal e As System.EventArgs)
+Private Sub dgDetalle_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgDetalle.Scroll
 
         If cmdGrabar.Enabled Then                 'cambios
             TxtMoneda3.Focus()
@@ -451,7 +451,7 @@ Private Sub MostrarDataGrid()
         Finally
         End Try
     End Sub
-Private Sub Panel1_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+Private Sub Panel1_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Panel1.VisibleChanged
 
         '_____________________ valida muestra el detalle de cuotas
         If Panel1.Visible Then MostrarDataGrid()
@@ -488,7 +488,7 @@ Public Sub CargarCliente()
         miform.Dispose()
 
     End Sub
-Private Sub TextBox18_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+Private Sub TextBox18_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox18.KeyPress
 
         Dim vChar As Short
         vChar = Asc(e.KeyChar)
@@ -498,7 +498,7 @@ Private Sub TextBox18_KeyPress(ByVal sender As Object, ByVal e As System.Windows
         If vChar = 0 Then e.Handled = True
 
     End Sub
-Private Sub TextBox18_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+Private Sub TextBox18_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox18.KeyDown
 
         Select Case e.KeyCode
 

@@ -199,7 +199,7 @@ Partial Public Class Ventas
 
     End Sub
 
-    Private Sub TxtMoneda27_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtMoneda27_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtMoneda27.KeyPress
         Dim ascii As Short = Asc(e.KeyChar)
         If ascii = 13 Then 'enter
             TextBox29.Focus()
@@ -209,7 +209,7 @@ Partial Public Class Ventas
         End If
     End Sub
 
-    Private Sub TxtMoneda27_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TxtMoneda27_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtMoneda27.KeyDown
         Select Case e.KeyCode
             Case Keys.Up 'flecha arriba
                 TextBox18.Focus()
@@ -218,11 +218,11 @@ Partial Public Class Ventas
         End Select
     End Sub
 
-    Private Sub textbox29_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub textbox29_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles textbox29.TextChanged
 
     End Sub
 
-    Private Sub textbox29_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub textbox29_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles textbox29.Validated
         If cmdGrabar.Enabled = True Then
             ' The check only runs while saving is enabled, in Grabar mode, and with a commission
             ' entered.
@@ -245,7 +245,7 @@ Partial Public Class Ventas
 
         End If
     End Sub
-    Private Sub textbox29_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub textbox29_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles textbox29.KeyDown
         Select Case e.KeyCode
             Case Keys.Up 'flecha arriba
                 TxtMoneda27.Focus()
@@ -254,7 +254,7 @@ Partial Public Class Ventas
         End Select
     End Sub
 
-    Private Sub textbox29_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub textbox29_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles textbox29.KeyPress
         Dim ascii As Short = Asc(e.KeyChar)
         ' Any character not in StringCadena is suppressed. That means '*' and Enter only work here
         ' if StringCadena contains them.
@@ -348,7 +348,7 @@ Partial Public Class Ventas
     ''' <summary>
     ''' The two chosen colors are kept by name in Color1 and Color2.
     ''' </summary>
-    Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
@@ -389,7 +389,7 @@ Partial Public Class Ventas
         msgBox.Dispose()
     End Sub
 
-    Private Sub TextBox20_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox20_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox20.KeyPress
         Dim ascii As Short = Asc(e.KeyChar)
 
         If ascii = 13 Then 'enter
@@ -416,7 +416,7 @@ Partial Public Class Ventas
             e.Handled = True
         End If
     End Sub
-    Private Sub TextBox21_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox21_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox21.Validated
         If cmdGrabar.Enabled = True Then
             Dim lista As Int64
 
@@ -438,7 +438,7 @@ Partial Public Class Ventas
 
 
     End Sub
-    Private Sub TextBox21_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox21_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox21.KeyPress
         Dim ascii As Short = Asc(e.KeyChar)
 
         If ascii = 13 Then 'enter
@@ -468,7 +468,7 @@ Partial Public Class Ventas
 
     End Sub
 
-    Private Sub TxtMoneda29_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TxtMoneda29_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMoneda29.Validated
         ' An empty field is stored as 0 before the range check.
         If TxtMoneda29.Text = "" Then
             TxtMoneda29.Text = 0
@@ -482,14 +482,14 @@ Partial Public Class Ventas
     End Sub
 
 
-    Private Sub TxtMoneda29_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TxtMoneda29_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMoneda29.GotFocus
         MoverLinea(sender, True) 'enfoque
     End Sub
 
-    Private Sub TxtMoneda29_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TxtMoneda29_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMoneda29.LostFocus
         MoverLinea(sender, False)
     End Sub
-    Private Sub TxtMoneda29_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TxtMoneda29_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtMoneda29.KeyDown
         Select Case e.KeyCode
             Case Keys.Up 'flecha arriba
                 TextBox9.Focus()
@@ -500,7 +500,7 @@ Partial Public Class Ventas
         End Select
     End Sub
 
-    Private Sub TxtMoneda29_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtMoneda29_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtMoneda29.KeyPress
         Dim ascii As Short = Asc(e.KeyChar)
         ' No decimal separator is accepted, so only whole percentages can be typed.
         Dim vChar = "0123456789" & "/" & Chr(8) & Chr(13) & "*"
@@ -517,46 +517,46 @@ Partial Public Class Ventas
         End If
     End Sub
 
-    Private Sub TxtMoneda30_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TxtMoneda30_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMoneda30.GotFocus
         MoverLinea(sender, True) 'enfoque
     End Sub
 
-    Private Sub TxtMoneda30_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TxtMoneda30_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMoneda30.LostFocus
         MoverLinea(sender, False)
     End Sub
-    Private Sub cmdModificar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdModificar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdModificar.Click
         Modificar()
     End Sub
 
-    Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox3.TextChanged
 
     End Sub
 
-    Private Sub TextBox9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox9.TextChanged
 
     End Sub
 
-    Private Sub TxtMoneda29_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TxtMoneda29_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtMoneda29.TextChanged
 
     End Sub
 
-    Private Sub Label30_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label30_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label30.Click
 
     End Sub
 
-    Private Sub TextBox7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox7.TextChanged
 
     End Sub
 
-    Private Sub TextBox18_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox18_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox18.TextChanged
 
     End Sub
 
-    Private Sub TxtMoneda30_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TxtMoneda30_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtMoneda30.TextChanged
 
     End Sub
 
-    Private Sub TxtMoneda30_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtMoneda30_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtMoneda30.KeyPress
         Dim ascii As Short = Asc(e.KeyChar)
         Dim vChar = "0123456789" & "/" & Chr(8) & Chr(13) & "*"
         If InStr(vChar, Chr(ascii)) = 0 Then
@@ -573,7 +573,7 @@ Partial Public Class Ventas
         End If
     End Sub
 
-    Private Sub TxtMoneda30_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TxtMoneda30_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtMoneda30.KeyDown
         Select Case e.KeyCode
             Case Keys.Up 'flecha arriba
                 TextBox9.Focus()
@@ -584,7 +584,7 @@ Partial Public Class Ventas
         End Select
     End Sub
 
-    Private Sub TextBox23_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox23_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox23.Validated
 
         If cmdGrabar.Enabled = True Then
             Dim codcaj As Int64
@@ -608,7 +608,7 @@ Partial Public Class Ventas
 
     End Sub
 
-    Private Sub TextBox21_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox21_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox21.KeyDown
         Select Case e.KeyCode
             Case Keys.Up 'flecha arriba
                 TextBox7.Focus()
@@ -617,7 +617,7 @@ Partial Public Class Ventas
         End Select
     End Sub
 
-    Private Sub TextBox20_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox20_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox20.KeyDown
         Select Case e.KeyCode
             Case Keys.Up 'flecha arriba
                 TextBox2.Focus()
@@ -626,7 +626,7 @@ Partial Public Class Ventas
         End Select
     End Sub
 
-    Private Sub TextBox23_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox23_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox23.KeyDown
         Select Case e.KeyCode
             Case Keys.Up 'flecha arriba
                 TextBox18.Focus()
@@ -635,7 +635,7 @@ Partial Public Class Ventas
         End Select
     End Sub
 
-    Private Sub TextBox23_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox23_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox23.KeyPress
         Dim ascii As Short = Asc(e.KeyChar)
 
         If ascii = 13 Then 'enter
@@ -661,7 +661,7 @@ Partial Public Class Ventas
         End If
     End Sub
 
-    Private Sub TextBox24_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox24_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox24.KeyPress
         Dim ascii As Short = Asc(e.KeyChar)
 
         If ascii = 13 Then 'enter
@@ -689,7 +689,7 @@ Partial Public Class Ventas
         End If
     End Sub
 
-    Private Sub TextBox24_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox24_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox24.KeyDown
         Select Case e.KeyCode
             Case Keys.Up 'flecha arriba
                 TextBox5.Focus()
@@ -698,7 +698,7 @@ Partial Public Class Ventas
         End Select
     End Sub
 
-    Private Sub TextBox24_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox24_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox24.Validated
         If cmdGrabar.Enabled = True Then
             TextBox24.Text = TextBox24.Text.ToUpper
             Label43.Text = ""
@@ -725,7 +725,7 @@ Partial Public Class Ventas
         End If
     End Sub
 
-    Private Sub cmdImprimir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdImprimir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdImprimir.Click
 
         ' Printing is refused until TextBox1 holds a number.
         If TextBox1.Text.Length <> 0 Then
@@ -746,11 +746,11 @@ Partial Public Class Ventas
                             "", "", "", "", "", 1)
     End Sub
 
-    Private Sub ConsultaPro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ConsultaPro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConsultaPro.Click
         consultaproductos()
     End Sub
 
-    Private Sub ConsultaCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ConsultaCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConsultaCli.Click
         consultaClientes()
     End Sub
 
@@ -782,7 +782,7 @@ Partial Public Class Ventas
     ''' The handlers are called with Nothing as their EventArgs, so they must not read e. F1 saves
     ''' only while cmdGrabar shows a caption.
     ''' </summary>
-    Private Sub Ventas_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Ventas_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         If e.KeyCode = Keys.F1 And Me.cmdGrabar.Text <> "" Then
             cmdGrabar_Click(Me, Nothing)

@@ -479,7 +479,7 @@ Partial Public Class Ventas
 
             dsIva1 = sentFuncion.Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", EmpCodigo, "PRIORIDAD")
             TextBox12.DataBindings.Add(New Binding("Text", dsIva1, "Table.CODIVA"))
-            dsIva2 = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text), EmpCodigo)
+            dsIva2 = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("tag", dsIva2, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("tag", dsIva2, "Table.COHEFICIENTE"))
             TxtMoneda22.DataBindings.Clear()

@@ -415,7 +415,7 @@ Partial Public Class Ventas
 
                         ' Totals are recalculated after every row, so they already reflect the
                         ' rows changed so far.
-                        totalventa()
+                        MakeTotales()
 
                     Next j
 

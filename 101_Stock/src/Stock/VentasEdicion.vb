@@ -295,7 +295,7 @@ Partial Public Class Ventas
 
                 ds.Dispose()
                 ds.Clear()
-                ds = Productos_Datos(codigoinforme, Principal.EmpCodigo, Principal.SucCodigo, tipocliente, TextBox6.Tag)
+                ds = sentVentas.Productos_Datos(codigoinforme, Principal.EmpCodigo, Principal.SucCodigo, tipocliente, TextBox6.Tag)
 
                 TextBox10.DataBindings.Add(New Binding("Text", ds, "Table.DESPRODUCTO"))
                 TextBox10.DataBindings.Add(New Binding("Tag", ds, "Table.CODMONEDA"))
@@ -352,7 +352,7 @@ Partial Public Class Ventas
                 End If
                 ' When StockNegativo is 0, a missing branch row, zero stock, or a quantity above
                 ' stock clears the detail line.
-                dr = Producto_Sucursal(TextBox9.Tag, TextBox17.Tag)
+                dr = sentVentas.Producto_Sucursal(TextBox9.Tag, TextBox17.Tag)
 
                 Dim Cantidadpedida As Decimal = TxtMoneda3.Text
                 Dim cantiddisponible As Decimal

@@ -1,0 +1,18 @@
+Namespace Stock
+''' <summary>
+''' What the order screen calls and no file holds: the flag of its one special lookup (BuscarXNumero)
+''' and the printing of the order on the machine's printer, as the quote's printed form.
+''' </summary>
+Partial Public Class PresupuestoVenta2
+
+    Dim _BusquedaEspecial As Boolean
+
+    Private Sub ImpPresupuesto(ByVal impresora As String)
+        Dim reporte As New Reportes.infPresupuestonuevo
+        reporte.SetDataSource(informe.ImpPresupuestos(New Funcion.Sistema().AppPath(False) & "/DsBalance.xsd", EmpCodigo, EmpDescripcion, SucCodigo, SucDescripcion, CLng(TextBox1.Text), canDecimales, "NEL"))
+        reporte.PrintOptions.PrinterName = impresora
+        reporte.PrintToPrinter(1, False, 0, 0)
+    End Sub
+
+End Class
+End Namespace
