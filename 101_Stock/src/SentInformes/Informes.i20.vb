@@ -244,6 +244,105 @@ Partial Public Class Informes
         Return LlenarInforme("ComisionTarjeta", consulta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
     End Function
 
+    ''' <summary>
+    ''' Comisión de Vendedores por Descuentos: the sales of the sellers (VN, condicionVendedor) in the
+    ''' dates, each in the band of its seller's commissions (VENDEDORCOMISION VC, condicionPorcentaje)
+    ''' that its discount falls in, with the commission of its amount in the report currency; one row a
+    ''' sale with detallado, else summed by seller and band.
+    ''' </summary>
+    Public Function InfComisionDescuentos(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal moneda As Object, ByVal desMoneda As String, ByVal cotizacion As String,
+                                          ByVal decimales As Integer, ByVal condicionVendedor As String, ByVal condicionPorcentaje As String, ByVal detallado As Boolean) As DataSet
+        Dim importe As String = EnMoneda("ISNULL(V.TOTALVENTA, 0)", "V")
+        Dim vendedor As String = "VN.NUMVENDEDOR, RTRIM(VN.DESVENDEDOR) AS DESVENDEDOR, VC.PORCENDESCUENTODESDE, VC.PORCENDESCUENTOHASTA, VC.PORCENCOMISION"
+        Dim desde As String = "FROM VENTAS V INNER JOIN VENDEDOR VN ON VN.CODVENDEDOR = V.CODVENDEDOR INNER JOIN VENDEDORCOMISION VC ON VC.CODVENDEDOR = VN.CODVENDEDOR " &
+            "AND ISNULL(V.PORCENTAJEDESCUENTO, 0) BETWEEN VC.PORCENDESCUENTODESDE AND VC.PORCENDESCUENTOHASTA " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 AND V.FECHAVENTA >= @DESDE AND V.FECHAVENTA < DATEADD(DAY, 1, @HASTA) " & condicionVendedor & condicionPorcentaje
+        Dim consulta As String = If(detallado,
+            "SELECT " & vendedor & ", RTRIM(V.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, ISNULL(V.PORCENTAJEDESCUENTO, 0) AS DESCUENTO, " &
+            importe & " AS IMPORTE, ROUND(" & importe & " * VC.PORCENCOMISION / 100, @DECIMALES) AS COMISION " & desde & " ORDER BY VN.NUMVENDEDOR, V.FECHAVENTA",
+            "SELECT " & vendedor & ", COUNT(*) AS VENTAS, SUM(" & importe & ") AS IMPORTE, ROUND(SUM(" & importe & ") * VC.PORCENCOMISION / 100, @DECIMALES) AS COMISION " & desde &
+            " GROUP BY VN.NUMVENDEDOR, VN.DESVENDEDOR, VC.PORCENDESCUENTODESDE, VC.PORCENDESCUENTOHASTA, VC.PORCENCOMISION ORDER BY VN.NUMVENDEDOR, VC.PORCENDESCUENTODESDE")
+        Return LlenarInforme("ComisionDescuentos", consulta, ConMoneda(moneda, cotizacion, decimales, "@DESDE", Fecha(fechaDesde), "@HASTA", Fecha(fechaHasta),
+                             "MONEDA", desMoneda, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta))
+    End Function
+
+    ''' <summary>
+    ''' Control de Cheques de Clientes: the cheques taken in at the registers (CCR, with its entry CI and
+    ''' the customer of the invoices it paid; condiciones) and in the receipts (CR, with its receipt CB;
+    ''' condicionesCobros), with their customer C and bank B, by due date.
+    ''' </summary>
+    Public Function infConsutaChequesRecibidos(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                               ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal condiciones As String, ByVal condicionesCobros As String) As DataSet
+        Dim cheque As String = "RTRIM(C.NUMCLIENTE) AS NUMCLIENTE, RTRIM(ISNULL(C.APELLIDO, '')) + ' ' + RTRIM(ISNULL(C.NOMBRE, '')) AS CLIENTE, ISNULL(RTRIM(B.DESBANCO), '') AS BANCO, "
+        Return LlenarInforme("ChequesRecibidos", "SELECT 'CAJA' AS ORIGEN, " & cheque & "RTRIM(CCR.NUMCHEQUE) AS NUMCHEQUE, RTRIM(ISNULL(CCR.LIBRADOR, '')) AS LIBRADOR, " &
+            "CONVERT(VARCHAR(10), CCR.FECHAVCTO, 103) AS FECHAVCTO, CCR.IMPORTE FROM CAJACHEQUESRECIBIDOS CCR INNER JOIN CAJAINGRESOS CI ON CI.CODINGRESO = CCR.CODINGRESO " &
+            "LEFT JOIN CLIENTES C ON C.CODCLIENTE = (SELECT MAX(VT.CODCLIENTE) FROM CAJAFACTURASCOBRADAS F INNER JOIN VENTAS VT ON VT.CODVENTA = F.CODVENTA WHERE F.CODINGRESO = CI.CODINGRESO) " &
+            "LEFT JOIN BANCO B ON B.CODBANCO = CCR.CODBANCO WHERE CCR.CODEMPRESA = @EMPRESA " & condiciones &
+            " UNION ALL SELECT 'COBRANZA' AS ORIGEN, " & cheque & "RTRIM(CR.NUMCHEQUE) AS NUMCHEQUE, RTRIM(ISNULL(CR.LIBRADOR, '')) AS LIBRADOR, " &
+            "CONVERT(VARCHAR(10), CR.FECHAVCTO, 103) AS FECHAVCTO, CR.IMPORTE FROM CHEQUERECIBIDO CR INNER JOIN COBRANZAS CB ON CB.CODCOBRANZA = CR.CODCOBRANZA " &
+            "LEFT JOIN CLIENTES C ON C.CODCLIENTE = CB.CODCLIENTE LEFT JOIN BANCO B ON B.CODBANCO = CR.CODBANCO WHERE CR.CODEMPRESA = @EMPRESA " & condicionesCobros &
+            " ORDER BY NUMCLIENTE, FECHAVCTO", "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+            "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta)
+    End Function
+
+    ''' <summary>
+    ''' Informe para el MIC: the quantities and amounts sold by branch (S) and product (P, its family F,
+    ''' line L and group R) of the company codEmpresa; condiciones on those aliases and the sale V, orden
+    ''' the screen's ORDER BY on P.CODIGOBARRA or P.DESCRIPCION. The ranges' texts are the header.
+    ''' </summary>
+    Public Function informeMIC(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal moneda As String,
+                               ByVal sucursalDesde As String, ByVal desSucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalHasta As String,
+                               ByVal productoDesde As String, ByVal desProductoDesde As String, ByVal productoHasta As String, ByVal desProductoHasta As String,
+                               ByVal familiaDesde As String, ByVal desFamiliaDesde As String, ByVal familiaHasta As String, ByVal desFamiliaHasta As String,
+                               ByVal lineaDesde As String, ByVal desLineaDesde As String, ByVal lineaHasta As String, ByVal desLineaHasta As String,
+                               ByVal rubroDesde As String, ByVal desRubroDesde As String, ByVal rubroHasta As String, ByVal desRubroHasta As String,
+                               ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal producto1 As String, ByVal producto2 As String, ByVal producto3 As String,
+                               ByVal tipo As Integer, ByVal cantDigitos As Integer, ByVal codPollito As Long, ByVal codPollo As Long, ByVal impuesto As Long,
+                               ByVal decimales As Integer, ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return LlenarInforme("ControlMIC", "SELECT * FROM (SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, " &
+            "ISNULL(RTRIM(F.DESFAMILIA), '') AS FAMILIA, ISNULL(RTRIM(L.DESLINEA), '') AS LINEA, ISNULL(RTRIM(R.DESRUBRO), '') AS RUBRO, SUM(D.CANTIDADVENTA) AS CANTIDAD, " &
+            "ROUND(SUM(D.CANTIDADVENTA * D.PRECIOVENTABRUTO * ISNULL(V.COTIZACION1, 1)), @DECIMALES) AS IMPORTE, @DESEMPRESA AS EMPRESA " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
+            "WHERE V.CODEMPRESA = @CODEMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones &
+            " GROUP BY S.NUMSUCURSAL, S.DESSUCURSAL, P.CODIGOBARRA, P.DESPRODUCTO, F.DESFAMILIA, L.DESLINEA, R.DESRUBRO) P " & orden,
+            "@CODEMPRESA", codEmpresa, "@DESEMPRESA", desEmpresa, "@DECIMALES", decimales, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+            "DESDEPRODUCTO", desProductoDesde, "HASTAPRODUCTO", desProductoHasta, "DESDEFAMILIA", desFamiliaDesde, "HASTAFAMILIA", desFamiliaHasta,
+            "DESDELINEA", desLineaDesde, "HASTALINEA", desLineaHasta, "DESDERUBRO", desRubroDesde, "HASTARUBRO", desRubroHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Comisión por Vendedor, summed: what the receipts of the company codEmpresa in the dates
+    ''' (dd/mm/yyyy) applied to the invoices of each seller (VN; condicionVendedor), and his commission
+    ''' (VENDEDOR.PORCOMISION) on it.
+    ''' </summary>
+    Public Function InfComisionVendedorPorcentajeCobros2(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codVendedorDesde As Object,
+                                                         ByVal codVendedorHasta As Object, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desVendedorDesde As String,
+                                                         ByVal desVendedorHasta As String, ByVal decimales As Integer, ByVal condiciones As String, ByVal condicionVendedor As String) As DataSet
+        Return LlenarInforme("ComisionCobros", "SELECT VN.NUMVENDEDOR, RTRIM(VN.DESVENDEDOR) AS DESVENDEDOR, ISNULL(VN.PORCOMISION, 0) AS PORCOMISION, SUM(FA.IMPORTE) AS COBRADO, " &
+            "ROUND(SUM(FA.IMPORTE) * ISNULL(VN.PORCOMISION, 0) / 100, @DECIMALES) AS COMISION, @DESEMPRESA AS EMPRESA " & Cobros() & condicionVendedor &
+            " GROUP BY VN.NUMVENDEDOR, VN.DESVENDEDOR, VN.PORCOMISION ORDER BY VN.NUMVENDEDOR",
+            "@CODEMPRESA", codEmpresa, "@DESEMPRESA", desEmpresa, "@DECIMALES", decimales, "@DESDE", Fecha(fechaDesde), "@HASTA", Fecha(fechaHasta),
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+    ''' <summary>Comisión por Vendedor, in detail: each receipt applied to an invoice of the seller, with its commission.</summary>
+    Public Function InfComisionDetalle(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codVendedorDesde As Object,
+                                       ByVal codVendedorHasta As Object, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desVendedorDesde As String,
+                                       ByVal desVendedorHasta As String, ByVal decimales As Integer, ByVal tipo As Integer, ByVal condiciones As String, ByVal condicionVendedor As String) As DataSet
+        Return LlenarInforme("ComisionDetalleCobranzas", "SELECT VN.NUMVENDEDOR, RTRIM(VN.DESVENDEDOR) AS DESVENDEDOR, RTRIM(CB.NUMCOMPROBANTE) AS RECIBO, CONVERT(VARCHAR(10), CB.FECHACOBRO, 103) AS FECHACOBRO, " &
+            "RTRIM(V.NUMVENTA) AS NUMVENTA, FA.IMPORTE AS COBRADO, ISNULL(VN.PORCOMISION, 0) AS PORCOMISION, ROUND(FA.IMPORTE * ISNULL(VN.PORCOMISION, 0) / 100, @DECIMALES) AS COMISION, " &
+            "@DESEMPRESA AS EMPRESA " & Cobros() & condicionVendedor & " ORDER BY VN.NUMVENDEDOR, CB.FECHACOBRO",
+            "@CODEMPRESA", codEmpresa, "@DESEMPRESA", desEmpresa, "@DECIMALES", decimales, "@DESDE", Fecha(fechaDesde), "@HASTA", Fecha(fechaHasta),
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+    ''' <summary>The receipts (CB) of the company @CODEMPRESA in the dates @DESDE to @HASTA, what they applied to each invoice (FA, V) and its seller (VN).</summary>
+    Private Shared Function Cobros() As String
+        Return "FROM COBRANZAS CB INNER JOIN FACTURAAFECTADA FA ON FA.CODCOBRANZA = CB.CODCOBRANZA INNER JOIN VENTAS V ON V.CODVENTA = FA.CODVENTA " &
+            "INNER JOIN VENDEDOR VN ON VN.CODVENDEDOR = V.CODVENDEDOR WHERE CB.CODEMPRESA = @CODEMPRESA AND CB.FECHACOBRO >= @DESDE AND CB.FECHACOBRO < DATEADD(DAY, 1, @HASTA) "
+    End Function
+
     ''' <summary>A date typed on a screen (dd/mm/yyyy) as a date for a parameter; DBNull when it is empty.</summary>
     Private Shared Function Fecha(ByVal texto As String) As Object
         Dim valor As Date
