@@ -343,6 +343,21 @@ Partial Public Class Informes
             "INNER JOIN VENDEDOR VN ON VN.CODVENDEDOR = V.CODVENDEDOR WHERE CB.CODEMPRESA = @CODEMPRESA AND CB.FECHACOBRO >= @DESDE AND CB.FECHACOBRO < DATEADD(DAY, 1, @HASTA) "
     End Function
 
+    ''' <summary>
+    ''' Control de Contadores: the purchases (C) of the ranges of condiciones (branch S, supplier PRO,
+    ''' voucher T, currency M, number, dates and payment form), each with its totals, as the
+    ''' accountants check them.
+    ''' </summary>
+    Public Function infControlContadores(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("ControlContadores", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(C.NUMCOMPRA) AS NUMCOMPRA, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS FECHACOMPRA, " &
+            "ISNULL(RTRIM(T.DESCOMPROBANTE), '') AS COMPROBANTE, RTRIM(PRO.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(PRO.APELLIDO, '')) + ' ' + RTRIM(ISNULL(PRO.NOMBRE, '')) AS PROVEEDOR, " &
+            "ISNULL(RTRIM(PRO.RUC), '') AS RUC, ISNULL(RTRIM(M.DESMONEDA), '') AS MONEDA, CASE WHEN ISNULL(C.MODALIDADPAGO, 0) = 0 THEN 'CONTADO' ELSE 'CREDITO' END AS CONDICION, " &
+            "C.TOTALEXENTA, C.TOTALGRAVADA, C.TOTALIVA, C.TOTALCOMPRA FROM COMPRAS C INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
+            "INNER JOIN PROVEEDOR PRO ON PRO.CODPROVEEDOR = C.CODPROVEEDOR LEFT JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = C.CODCOMPROBANTE " &
+            "LEFT JOIN MONEDA M ON M.CODMONEDA = C.CODMONEDA WHERE C.CODEMPRESA = @EMPRESA " & condiciones & " ORDER BY S.NUMSUCURSAL, C.FECHACOMPRA, C.NUMCOMPRA",
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
     ''' <summary>A date typed on a screen (dd/mm/yyyy) as a date for a parameter; DBNull when it is empty.</summary>
     Private Shared Function Fecha(ByVal texto As String) As Object
         Dim valor As Date
