@@ -820,7 +820,7 @@ Partial Public Class ConfigurarCuentasProceso
     ''' through Mensaje.
     ''' </summary>
     Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
-        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox1, Label6, , , , , EmpCodigo))
+        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox1, Label6, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", EmpCodigo))
     End Sub
 
     Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged
@@ -858,7 +858,7 @@ Partial Public Class ConfigurarCuentasProceso
     End Sub
 
     Private Sub TextBox2_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.Validated
-        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox2, Label7, , , , , EmpCodigo))
+        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox2, Label7, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", EmpCodigo))
     End Sub
 
     Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox3.TextChanged
@@ -893,7 +893,7 @@ Partial Public Class ConfigurarCuentasProceso
     End Sub
 
     Private Sub TextBox3_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox3.Validated
-        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox3, Label8, , , , , EmpCodigo))
+        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox3, Label8, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", EmpCodigo))
     End Sub
 
     Private Sub TextBox4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox4.TextChanged
@@ -928,7 +928,7 @@ Partial Public Class ConfigurarCuentasProceso
     End Sub
 
     Private Sub TextBox4_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox4.Validated
-        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox4, Label9, , , , , EmpCodigo))
+        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox4, Label9, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", EmpCodigo))
     End Sub
 
     Private Sub TextBox5_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox5.TextChanged
@@ -967,7 +967,7 @@ Partial Public Class ConfigurarCuentasProceso
     End Sub
 
     Private Sub TextBox5_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox5.Validated
-        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox5, Label10, , , , , EmpCodigo))
+        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox5, Label10, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", EmpCodigo))
     End Sub
 
     Private Sub cmdSalir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSalir.Click
@@ -1225,7 +1225,7 @@ Partial Public Class ConfigurarCuentasProceso
     End Sub
 
     Private Sub TextBox7_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox7.Validated
-        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox7, Label16, , , , , EmpCodigo))
+        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox7, Label16, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", EmpCodigo))
     End Sub
 
     Private Sub TextBox8_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox8.KeyDown
@@ -1256,7 +1256,7 @@ Partial Public Class ConfigurarCuentasProceso
     End Sub
 
     Private Sub TextBox8_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox8.Validated
-        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox8, Label17, , , , , EmpCodigo))
+        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox8, Label17, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", EmpCodigo))
     End Sub
 
     Private Sub TextBox9_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox9.KeyDown
@@ -1287,7 +1287,7 @@ Partial Public Class ConfigurarCuentasProceso
     End Sub
 
     Private Sub TextBox9_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox9.Validated
-        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox9, Label18, , , , , EmpCodigo))
+        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox9, Label18, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", EmpCodigo))
     End Sub
 
     Private Sub TextBox10_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox10.KeyDown
@@ -1318,7 +1318,7 @@ Partial Public Class ConfigurarCuentasProceso
     End Sub
 
     Private Sub TextBox10_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox10.Validated
-        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox10, Label19, , , , , EmpCodigo))
+        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox10, Label19, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", EmpCodigo))
     End Sub
 
     ''' <summary>
@@ -1355,7 +1355,7 @@ Partial Public Class ConfigurarCuentasProceso
     End Sub
 
     Private Sub TextBox11_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox11.Validated
-        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox11, Label20, , , , , EmpCodigo))
+        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdProcesar, TextBox11, Label20, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", EmpCodigo))
     End Sub
 End Class
 End Namespace
