@@ -349,7 +349,16 @@ Partial Public Class Informes
     ''' accountants check them.
     ''' </summary>
     Public Function infControlContadores(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String) As DataSet
-        Return LlenarInforme("ControlContadores", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(C.NUMCOMPRA) AS NUMCOMPRA, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS FECHACOMPRA, " &
+        Return ComprasDeRangos("ControlContadores", fechaDesde, fechaHasta, condiciones)
+    End Function
+
+    ''' <summary>Control de Créditos: the same purchases of the ranges of condiciones, on the same aliases.</summary>
+    Public Function infConsutaCreditosClientes(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desde As String, ByVal hasta As String, ByVal condiciones As String) As DataSet
+        Return ComprasDeRangos("ConsultaCreditosClientes", fechaDesde, fechaHasta, condiciones)
+    End Function
+
+    Private Function ComprasDeRangos(ByVal tabla As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme(tabla, "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(C.NUMCOMPRA) AS NUMCOMPRA, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS FECHACOMPRA, " &
             "ISNULL(RTRIM(T.DESCOMPROBANTE), '') AS COMPROBANTE, RTRIM(PRO.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(PRO.APELLIDO, '')) + ' ' + RTRIM(ISNULL(PRO.NOMBRE, '')) AS PROVEEDOR, " &
             "ISNULL(RTRIM(PRO.RUC), '') AS RUC, ISNULL(RTRIM(M.DESMONEDA), '') AS MONEDA, CASE WHEN ISNULL(C.MODALIDADPAGO, 0) = 0 THEN 'CONTADO' ELSE 'CREDITO' END AS CONDICION, " &
             "C.TOTALEXENTA, C.TOTALGRAVADA, C.TOTALIVA, C.TOTALCOMPRA FROM COMPRAS C INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
