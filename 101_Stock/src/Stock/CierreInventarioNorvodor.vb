@@ -4,7 +4,7 @@ Imports SentInventarioNorvodor
 
 Namespace Stock
 Partial Public Class CierreInventarioNorvodor
-    Dim aperturacierre As New InventarioNorvodor
+    Dim aperturacierre As New SentInventarioNorvodor.InventarioNorvodor
     Sub New()
 
         ' Llamada necesaria para el diseñador.
