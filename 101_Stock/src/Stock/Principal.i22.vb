@@ -1,0 +1,54 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Xml
+
+Namespace Stock
+Partial Module Principal
+
+    ''' <summary>
+    ''' The opening of the cash register that the cash screens (Ingresos, Egresos) record with their
+    ''' movements and check the closings against; 0, no opening chosen, checks every closing of the register.
+    ''' </summary>
+    Public CodApertura As Int64
+
+    ''' <summary>The scale's folders: the one its sales are read from and the one its price file is written to.</summary>
+    Public DirOrigen, DirDestino As String
+
+    ''' <summary>
+    ''' Reads the scale's folders (keys DirOrigen and DirDestino of ElriVo.xml's Usuario section, which
+    ''' Configurar Balanza writes); a missing key leaves its folder as it was.
+    ''' </summary>
+    Public Sub LeerDirActual()
+        Dim xmlDoc As New XmlDocument()
+        xmlDoc.Load(Path.GetDirectoryName([Assembly].GetExecutingAssembly().Location) & "\ElriVo.xml")
+        For Each nodo As XmlNode In xmlDoc("configuration")("Usuario")
+            If nodo.Name = "add" Then
+                If nodo.Attributes.GetNamedItem("key").Value = "DirOrigen" Then DirOrigen = nodo.Attributes.GetNamedItem("value").Value
+                If nodo.Attributes.GetNamedItem("key").Value = "DirDestino" Then DirDestino = nodo.Attributes.GetNamedItem("value").Value
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Shows the image in the Imagen window, where another can be chosen; the one it holds when it
+    ''' closes, and its file, come back.
+    ''' </summary>
+    Public Sub MostrarImagen(ByVal color1 As Color, ByVal color2 As Color, ByVal titulo1 As String, ByVal titulo2 As String, ByVal texto1 As String, ByVal texto2 As String,
+                             ByRef imagen As Image, ByRef direccion As String)
+        Using frm As New Imagen
+            frm.TopLeftColor.Color = color1
+            frm.BottomRightColor.Color = color2
+            frm.Label1.Text = titulo1
+            frm.Label2.Text = titulo2
+            frm.TextBox1.Text = texto1
+            frm.TextBox2.Text = texto2
+            frm.PictureBox1.Image = imagen
+            frm.direccionImagen = direccion
+            frm.ShowDialog()
+            imagen = frm.PictureBox1.Image
+            direccion = frm.direccionImagen
+        End Using
+    End Sub
+
+End Module
+End Namespace
