@@ -165,4 +165,54 @@ Public Class RemisionTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Stock en Falta: a product under its minimum stock, typed and added, is listed as in short supply
+    ''' with its stock; taken off, it is no longer listed.
+    ''' </summary>
+    <Fact>
+    Public Sub StockEnFalta_ListaElProductoBajoSuMinimoQueSeAgregaYNoElQueSeQuita()
+        Valor("INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO, CODMONEDA, PRODUCTOACTIVO, STOCKMINIMO, CANTIDAD) VALUES (153, 1, '15301', 'CAL', 1, 1, 5, 2)")
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim pantalla = CType(Sesion.Pulsar("PruebaToolStripMenuItem"), StockEnFalta)
+            Dim lista = Function() CType(pantalla.Controls.Find("DGproducto", True).Single(), DataGridView).Rows.Cast(Of DataGridViewRow).
+                                   Select(Function(r) $"{r.Cells("Codigo de Barra").Value}|{r.Cells("EN FALTA").Value}|{CInt(r.Cells("CANTIDAD").Value)}").ToList()
+            Escribir(pantalla.TextBox1, "15301")
+            Sesion.Cerrar(Sub() pantalla.Agregar.PerformClick())
+            Assert.Contains("15301|SI|2", lista())
+            Escribir(pantalla.TextBox1, "15301")
+            Sesion.Cerrar(Sub() pantalla.Eliminar.PerformClick())
+            Assert.DoesNotContain(lista(), Function(f) f.StartsWith("15301|"))
+            Assert.Empty(Sesion.Mensajes)
+            pantalla.Close()
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
+    ''' <summary>Each item of the menus that MDIStock2.13 handles opens its screen (as a window of the main one, or as a dialog).</summary>
+    <Fact>
+    Public Sub MenusDeMDIStock2_13_CadaItemAbreSuPantalla()
+        Dim pantallas As New Dictionary(Of String, Type) From {
+            {"VariaciónDePrecioToolStripMenuItem", GetType(ProductosVariacionPrecio)}, {"ProductosConStockMinimoOCeroToolStripMenuItem", GetType(ProductoStockMinimo)},
+            {"StockValorizadoComprasToolStripMenuItem", GetType(StockValorizadoCompras)}, {"PruebaToolStripMenuItem", GetType(StockEnFalta)},
+            {"ProductoEnFaltaToolStripMenuItem", GetType(ProductoStockEnFaltaImpresion2)}, {"ConfiguracionDeCorreoToolStripMenuItem", GetType(frmConfiguracionEmail)},
+            {"InutilizarVentaToolStripMenuItem", GetType(AnularDevolucionVenta)}, {"VerPendientesFEToolStripMenuItem", GetType(frmPendientesDeEnvios)},
+            {"ToolStripMenuItem13", GetType(AnularVenta)}, {"RemisiónToolStripMenuItem", GetType(EntregaMercaderiaRemisionCOPIA2)},
+            {"ControlDeCargaDeRemisiónToolStripMenuItem", GetType(ControlEnvioRemisión)}, {"ToolStripMenuItem14", GetType(EstadisticoComprasProveedor)},
+            {"PorProveedorToolStripMenuItem", GetType(EstadisticoVentasProveedor)}, {"MedidaToolStripMenuItem", GetType(Medida)}, {"TalleToolStripMenuItem", GetType(Talle)},
+            {"AnularRemisiónToolStripMenuItem", GetType(AnularRemision)}, {"InutilizarRemisiónToolStripMenuItem", GetType(AnularRemision)}}
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim abiertas As New List(Of String)
+            For Each opcion In pantallas
+                ' Closing the delivery screen leaves its delivery point, whose lookup by a blank number fails on this stand-in (NUMSUCURSAL is numeric here).
+                Dim pantalla = Sesion.Pulsar(opcion.Key, Sub(f) If TypeOf f Is EntregaMercaderiaRemisionCOPIA2 Then CType(f, EntregaMercaderiaRemisionCOPIA2).TextBox37.Text = "1")
+                abiertas.Add(opcion.Key & "=" & pantalla?.GetType().Name & If(pantalla?.Text.StartsWith("Inutilizar"), " (inutiliza)", ""))
+                If pantalla IsNot Nothing AndAlso Not pantalla.IsDisposed Then pantalla.Close()
+            Next
+            Assert.Equal(pantallas.Select(Function(p) p.Key & "=" & p.Value.Name & If(p.Key.StartsWith("Inutilizar"), " (inutiliza)", "")), abiertas)
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
 End Class

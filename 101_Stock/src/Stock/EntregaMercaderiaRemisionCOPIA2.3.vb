@@ -60,7 +60,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
     Sub CargarDetalle()
         Call limpiarDetalle()
         myDataSet = New DataSet
-        dr = sentEntregaMercaderia.drDetalleVentas2(Val(TextBox29.Tag), Val(TextBox1.Text), presu)
+        dr = sentEntregaMercaderiaManualDE.drDetalleVentas(Val(TextBox29.Tag), Val(TextBox1.Text), venta)
         Call MakeTable()
         Call MakeTableDetVenta()
         Dim ivaDet As Decimal
@@ -76,7 +76,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 Dim nrocod As String = Descripcion_Tabla("CodProducto", "PRODUCTOS", "CODIGOBARRA", Me.TextBox9.Text, Principal.EmpCodigo, True)
                 TxtMoneda3.Text = dr.Item("CANTIDADVENTA")
                 TxtMoneda2.Text = dr.Item("CANTIDADENTREGA22")
-                TxtMoneda4.Text = sentEntregaMercaderia.Entrega_Ventas2(nrocod, Me.TextBox1.Text, presu)
+                TxtMoneda4.Text = sentEntregaMercaderiaManualDE.Entrega_Ventas(nrocod, Me.TextBox1.Text, venta)
 
                 TxtMoneda3.TextoSQL(TxtMoneda3.Text)
                 TxtMoneda2.TextoSQL(TxtMoneda2.Text)
