@@ -406,9 +406,10 @@ Partial Public Class Funcion
     ''' The rows of the search dialog (BuscadoresGrilla): code, number and description of the table,
     ''' with up to four more columns (CAMPO1 to CAMPO4), filtered by the condition, which ends in
     ''' "CODEMPRESA = " and takes the company there, or by the company alone, and sorted by the
-    ''' column of that position (0 the number, 1 the description, 2 to 5 the extra columns).
+    ''' column of that position (0 the number, 1 the description, 2 to 5 the extra columns). The
+    ''' condition may name @TEXTO: the text typed, bound as LIKE's %texto%.
     ''' </summary>
-    Public Function CargarBuscadorGrilla(ByVal nombre_tabla As String, ByVal nombre_codigo As String, ByVal nombre_numcodigo As String, ByVal nombre_descripcion As String, ByVal codigo_empresa As String, ByVal orden As Integer, Optional ByVal sentencia_where As String = "", Optional ByVal groupby As String = "", Optional ByVal having As String = "", Optional ByVal ordenby As String = "", Optional ByVal campo1 As String = "", Optional ByVal campo2 As String = "", Optional ByVal campo3 As String = "", Optional ByVal campo4 As String = "") As DataTable
+    Public Function CargarBuscadorGrilla(ByVal nombre_tabla As String, ByVal nombre_codigo As String, ByVal nombre_numcodigo As String, ByVal nombre_descripcion As String, ByVal codigo_empresa As String, ByVal orden As Integer, Optional ByVal sentencia_where As String = "", Optional ByVal groupby As String = "", Optional ByVal having As String = "", Optional ByVal ordenby As String = "", Optional ByVal campo1 As String = "", Optional ByVal campo2 As String = "", Optional ByVal campo3 As String = "", Optional ByVal campo4 As String = "", Optional ByVal texto As String = "") As DataTable
         Dim consulta As String = "SELECT " & nombre_codigo & " AS CODIGO, " & nombre_numcodigo & " AS NUMCODIGO, RTRIM(" & nombre_descripcion & ") AS DESCRIPCION"
         Dim campos() As String = {campo1, campo2, campo3, campo4}
         For i As Integer = 0 To 3
@@ -424,7 +425,7 @@ Partial Public Class Funcion
         If If(having, "").Trim <> "" Then consulta = consulta & " HAVING " & having
         Dim columnas() As String = {"NUMCODIGO", "DESCRIPCION", "CAMPO1", "CAMPO2", "CAMPO3", "CAMPO4"}
         If orden >= 0 And orden <= 5 Then consulta = consulta & " ORDER BY " & columnas(orden)
-        Dim dt As DataTable = Tabla_Parametros(consulta, "@EMPRESA", Val(codigo_empresa))
+        Dim dt As DataTable = Tabla_Parametros(consulta, "@EMPRESA", Val(codigo_empresa), "@TEXTO", "%" & If(texto, "") & "%")
         dt.TableName = "dtResultado"
         Return dt
     End Function

@@ -35,5 +35,191 @@ Partial Public Class Informes
             "WHERE F.CODFORMULA = @CODIGO AND F.CODEMPRESA = @EMPRESA ORDER BY D.LINEANUMERO", "@CODIGO", codFormula, "@DECIMALES", decimales)
     End Function
 
+    ''' <summary>A formula of the derived products (tipo 1) or of production, with its lines at the products' average cost.</summary>
+    Public Function ImpFormula(ByVal codFormula As Long, ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return Formulas(If(tipo = 1, "PRODUCCIONDERIVADOFORMULA", "PRODUCCIONFORMULA"), codFormula, decimales, tipo)
+    End Function
+
+    ''' <summary>All the formulas of the derived products (tipo 1) or of production, with their lines.</summary>
+    Public Function InfFormula(ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return Formulas(If(tipo = 1, "PRODUCCIONDERIVADOFORMULA", "PRODUCCIONFORMULA"), 0, decimales, tipo)
+    End Function
+
+    Public Function ImpFormulaPasta(ByVal codFormula As Long, ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return Formulas("PRODUCCIONPASTAFORMULA", codFormula, decimales, tipo)
+    End Function
+
+    Public Function InfFormulaPasta(ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return Formulas("PRODUCCIONPASTAFORMULA", 0, decimales, tipo)
+    End Function
+
+    Public Function ImpFormulaPreMezcla(ByVal codFormula As Long, ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return Formulas("PRODUCCIONPREMEZCLAFORMULA", codFormula, decimales, tipo)
+    End Function
+
+    Public Function InfFormulaPreMezcla(ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return Formulas("PRODUCCIONPREMEZCLAFORMULA", 0, decimales, tipo)
+    End Function
+
+    Public Function ImpFormulaFabrica(ByVal codFormula As Long, ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return Formulas("PRODUCCIONFORMULAFABRICA", codFormula, decimales, tipo)
+    End Function
+
+    Public Function InfFormulaFabrica(ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return Formulas("PRODUCCIONFORMULAFABRICA", 0, decimales, tipo)
+    End Function
+
+    ''' <summary>
+    ''' The formulas of a kind (the header table; its lines in the same name with DETALLE, the
+    ''' factory's in PRODUCCIONFORMULADETALLEFABRICA), one (codFormula) or all (0): the product made
+    ''' (a factory formula names itself), its yield and state (1 the active one), and each line's
+    ''' product and quantity at the product's average cost.
+    ''' </summary>
+    Private Function Formulas(ByVal tabla As String, ByVal codFormula As Long, ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Dim fabrica As Boolean = tabla = "PRODUCCIONFORMULAFABRICA"
+        Dim lineas As String = If(fabrica, "PRODUCCIONFORMULADETALLEFABRICA", tabla.Replace("FORMULA", "FORMULADETALLE"))
+        Dim producto As String = If(fabrica, "'' AS CODIGOPRODUCTO, RTRIM(F.DESFORMULA) AS PRODUCTO", "RTRIM(P.CODIGOBARRA) AS CODIGOPRODUCTO, RTRIM(P.DESPRODUCTO) AS PRODUCTO")
+        Return LlenarInforme("Formula", "SELECT F.CODFORMULA, " & producto & ", CONVERT(VARCHAR(10), F.FECHAFORMULA, 103) AS FECHA, F.RENDIMIENTO, " &
+            "CASE F.ESTADO WHEN 1 THEN 'ACTIVA' ELSE 'INACTIVA' END AS ESTADO, D.CODLINEA, RTRIM(DP.CODIGOBARRA) AS CODIGOBARRA, RTRIM(DP.DESPRODUCTO) AS DESPRODUCTO, " &
+            "D.CANTIDAD, ROUND(ISNULL(DP.COSTOPP, 0), @DECIMALES) AS COSTO, ROUND(D.CANTIDAD * ISNULL(DP.COSTOPP, 0), @DECIMALES) AS TOTAL, @TIPO AS TIPO " &
+            "FROM " & tabla & " F INNER JOIN " & lineas & " D ON D.CODFORMULA = F.CODFORMULA INNER JOIN PRODUCTOS DP ON DP.CODPRODUCTO = D.CODPRODUCTO " &
+            If(fabrica, "", "LEFT JOIN PRODUCTOS P ON P.CODPRODUCTO = F.CODPRODUCTO ") &
+            "WHERE F.CODEMPRESA = @EMPRESA AND (@CODIGO = 0 OR F.CODFORMULA = @CODIGO) ORDER BY F.CODFORMULA, D.CODLINEA",
+            "@CODIGO", codFormula, "@DECIMALES", decimales, "@TIPO", tipo)
+    End Function
+
+    ''' <summary>The adjustment printed on the printer as a ticket (Reportes.impAjuste, the data of ImpAjuste).</summary>
+    Public Sub ImprimirTiketTmuAjustes(ByVal impresora As String, ByVal codAjuste As Long, ByVal codSucursal As Long, ByVal canDecimales As Integer, ByVal codEmpresa As Long, ByVal codUsuario As Long)
+        Dim reporte As New Reportes.impAjuste
+        reporte.SetDataSource(ImpAjuste(Esquema(), codEmpresa, Empresa(codEmpresa), codSucursal, Escalar("SELECT RTRIM(DESSUCURSAL) FROM SUCURSAL WHERE CODSUCURSAL = @CODIGO", codSucursal), codAjuste))
+        reporte.PrintOptions.PrinterName = impresora
+        reporte.PrintToPrinter(1, False, 0, 0)
+    End Sub
+
+    ''' <summary>Ficha del Artículo (FichaArticuloN): InfFichaArticulo's movements of the ranges; the other texts only describe them.</summary>
+    Public Function InfFichaArticuloN(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal monedaInforme As Object,
+                                      ByVal sucursalDesde As String, ByVal desSucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalHasta As String,
+                                      ByVal productoDesde As String, ByVal desProductoDesde As String, ByVal productoHasta As String, ByVal desProductoHasta As String,
+                                      ByVal familiaDesde As String, ByVal desFamiliaDesde As String, ByVal familiaHasta As String, ByVal desFamiliaHasta As String,
+                                      ByVal lineaDesde As String, ByVal desLineaDesde As String, ByVal lineaHasta As String, ByVal desLineaHasta As String,
+                                      ByVal rubroDesde As String, ByVal desRubroDesde As String, ByVal rubroHasta As String, ByVal desRubroHasta As String,
+                                      ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal producto1 As String, ByVal producto2 As String, ByVal producto3 As String,
+                                      ByVal tipo As Object, ByVal titulo As String, ByVal opcion1 As Object, ByVal opcion2 As Object, ByVal codMoneda As Object, ByVal decimales As Object,
+                                      ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return InfFichaArticulo(desSucursalDesde, desSucursalHasta, fechaDesde, fechaHasta, condiciones, orden)
+    End Function
+
+    ''' <summary>
+    ''' Resumen de IVA recalculado: the VAT of the sales of the ranges (condiciones on V, S, CL, TC, M
+    ''' and the dates), as infResumenIVA lists it.
+    ''' </summary>
+    Public Function infResumenVentasIVARECALCULADOVITAL(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal sucursalDesde As String,
+                                                        ByVal sucursalHasta As String, ByVal clienteDesde As String, ByVal clienteHasta As String, ByVal fechaDesde As String,
+                                                        ByVal fechaHasta As String, ByVal comprobanteDesde As String, ByVal comprobanteHasta As String, ByVal codMoneda As Object,
+                                                        ByVal numMoneda As String, ByVal moneda As String, ByVal cotizacion As Decimal, ByVal decimales As Integer,
+                                                        ByVal condiciones As String, ByVal vendedorDesde As String, ByVal vendedorHasta As String, ByVal modalidad As Integer) As DataSet
+        Return ResumenVentasIVA("ResumenIVARecalculado", "CONVERT(VARCHAR(10), V.FECHAVENTA, 103)", sucursalDesde, sucursalHasta, clienteDesde, clienteHasta, fechaDesde, fechaHasta, moneda, condiciones)
+    End Function
+
+    ''' <summary>
+    ''' The same sales for the accounting import (Exportar): Detalle a row a sale in its columns
+    ''' (Campo4 the customer, Campo8 the kind of sale, Campo9 the number, Campo10 the date as
+    ''' yyyy/mm/dd, Campo11 the RUC, Campo12 the tax kind, Campo14 the branch, Campo15 the
+    ''' payment, Campo16 the due date, Campo17 the origin, Campo22 the voucher's account; Numero1
+    ''' exempt, Numero2 taxed, Numero4 VAT, Numero6 total, Numero13 1 when void).
+    ''' </summary>
+    Public Function ExportarVentasIVARECALCULADO(ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal sucursalDesde As String, ByVal sucursalHasta As String,
+                                                 ByVal clienteDesde As String, ByVal clienteHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                 ByVal comprobanteDesde As String, ByVal comprobanteHasta As String, ByVal codMoneda As Object, ByVal numMoneda As String,
+                                                 ByVal moneda As String, ByVal cotizacion As Decimal, ByVal decimales As Integer, ByVal condiciones As String,
+                                                 ByVal vendedorDesde As String, ByVal vendedorHasta As String, ByVal modalidad As Integer) As DataSet
+        Dim numeros As String = String.Join(", ", {3, 5, 9, 11, 12, 14, 15}.Select(Function(n) "0 AS Numero" & n))
+        Dim textos As String = String.Join(", ", {13, 18, 19, 21}.Select(Function(n) "'' AS Campo" & n))
+        Return LlenarInforme("Detalle", "SELECT LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS Campo4, " &
+            "CASE WHEN ISNULL(V.MODALIDADPAGO, 0) = 1 THEN 'CREDITO' ELSE 'CONTADO' END AS Campo8, RTRIM(V.NUMVENTA) AS Campo9, CONVERT(VARCHAR(10), V.FECHAVENTA, 111) AS Campo10, " &
+            "RTRIM(ISNULL(CL.RUC, '')) AS Campo11, 'I' AS Campo12, RTRIM(S.NUMSUCURSAL) AS Campo14, CAST(ISNULL(V.MODALIDADPAGO, 0) AS VARCHAR(2)) AS Campo15, " &
+            "CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS Campo16, 'V' AS Campo17, RTRIM(ISNULL(PL.NUMPLANCUENTA, '')) AS Campo22, " & textos & ", " &
+            "ISNULL(V.TOTALEXENTA, 0) AS Numero1, ISNULL(V.TOTALGRAVADA, 0) AS Numero2, ISNULL(V.TOTALIVA, 0) AS Numero4, ISNULL(V.TOTALVENTA, 0) AS Numero6, " &
+            "CASE WHEN ISNULL(V.ESTADO, 0) = 0 THEN 0 ELSE 1 END AS Numero13, " & numeros & " " &
+            "FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE " &
+            "LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE LEFT JOIN MONEDA M ON M.CODMONEDA = V.CODMONEDA LEFT JOIN PLANCUENTAS PL ON PL.CODPLANCUENTA = TC.CODPLANCUENTA " &
+            "WHERE V.CODEMPRESA = @EMPRESA " & condiciones & " ORDER BY V.FECHAVENTA, V.NUMVENTA")
+    End Function
+
+    ''' <summary>
+    ''' The SENACSA form of a page (ten lines a page, the first page 1) of the screen's lines (Codigo,
+    ''' Descripcion, LOTE, Cantidad, Envase, CantidadEnvase, Numero): Cabecera holds the texts
+    ''' (Campo1-10) and the page, Detalle those lines.
+    ''' </summary>
+    Public Function ImpFormularioSENACSA2023(ByVal lineas As DataTable, ByVal numero As String, ByVal fecha As String, ByVal destino As String, ByVal texto1 As String,
+                                             ByVal texto2 As String, ByVal texto3 As String, ByVal texto4 As String, ByVal texto5 As String, ByVal comprobantes As String,
+                                             ByVal pagina As Integer) As DataSet
+        Dim ds As New DataSet("DsBalance")
+        Dim cabecera As DataTable = ds.Tables.Add("Cabecera")
+        Dim textos() As String = {empDescripcion, numero, fecha, destino, texto1, texto2, texto3, texto4, texto5, comprobantes}
+        For i As Integer = 0 To textos.Length - 1
+            cabecera.Columns.Add("Campo" & (i + 1), GetType(String))
+        Next
+        cabecera.Columns.Add("Pagina", GetType(Integer))
+        cabecera.Rows.Add(textos.Select(Function(t) CObj(If(t, ""))).Concat({CObj(pagina)}).ToArray)
+        Dim detalle As DataTable = lineas.Clone
+        detalle.TableName = "Detalle"
+        For Each fila As DataRow In lineas.Rows.Cast(Of DataRow).Skip((pagina - 1) * 10).Take(10)
+            detalle.ImportRow(fila)
+        Next
+        ds.Tables.Add(detalle)
+        Return ds
+    End Function
+
+    ''' <summary>The sellers (VENDEDOR), by number (tipo 1) or by name, in the list layout under the title.</summary>
+    Public Function infVendedor(ByVal tipo As Integer, ByVal titulo As String) As DataSet
+        Return ListadoTabla("VENDEDOR", "VENDEDOR", Orden(tipo, "VENDEDOR"), titulo)
+    End Function
+
+    ''' <summary>Productos en Falta: the products marked missing (FALTA_PROD.FALTA 1) of the branch, with its stock and when and by whom.</summary>
+    Public Function InfStockEnFalta(ByVal codSucursal As Long, ByVal desde As String, ByVal hasta As String) As DataSet
+        Return LlenarInforme("StockEnFalta", "SELECT RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, ISNULL(PS.CANTIDAD, 0) AS EXISTENCIA, " &
+            "CONVERT(VARCHAR(10), F.FECHAFALTA, 103) AS FECHAFALTA, RTRIM(ISNULL(U.DESUSUARIO, '')) AS USUARIO, RTRIM(S.DESSUCURSAL) AS SUCURSAL " &
+            "FROM FALTA_PROD F INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = F.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = F.CODSUCURSAL " &
+            "LEFT JOIN PRODUCTOSUCURSAL PS ON PS.CODPRODUCTO = F.CODPRODUCTO AND PS.CODSUCURSAL = F.CODSUCURSAL LEFT JOIN USUARIO U ON U.CODUSUARIO = F.CODUSUARIO " &
+            "WHERE F.FALTA = 1 AND F.CODSUCURSAL = @SUCURSAL AND F.CODEMPRESA = @EMPRESA ORDER BY P.CODIGOBARRA", "@SUCURSAL", codSucursal)
+    End Function
+
+    ''' <summary>
+    ''' Saldo de Órdenes de Producción: each line of the production orders of the ranges (condiciones on
+    ''' P, F, L, R, OP, OPD) with what it ordered and what is left to make, in the screen's order.
+    ''' </summary>
+    Public Function InfSaldoOrdenesProduccion(ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return LlenarInforme("SaldoOrdenesProduccion", "SELECT OP.NUMEROOP, CONVERT(VARCHAR(10), OP.FECHAOP, 103) AS FECHA, " &
+            "LTRIM(RTRIM(ISNULL(PR.APELLIDO, '')) + ' ' + RTRIM(ISNULL(PR.NOMBRE, ''))) AS PROVEEDOR, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, " &
+            "OPD.CANTIDAD, ISNULL(OPD.SALDO, 0) AS SALDO FROM ORDENPRODUCCION OP INNER JOIN ORDENPRODUCCIONDETALLE OPD ON OPD.CODORDENPRODUCCION = OP.CODORDENPRODUCCION " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = OPD.CODPRODUCTO LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA " &
+            "LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO LEFT JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = OP.CODPROVEEDOR WHERE OP.CODEMPRESA = @EMPRESA " & condiciones &
+            Ordenado("OP.NUMEROOP", orden))
+    End Function
+
+    ''' <summary>
+    ''' Facturas Pendientes sin Cheque: the purchases with a payment order (condicion on C, OP, P) that
+    ''' has no cheque yet (tipo 1), or whose cheque is drawn while the purchase still owes (tipo 2).
+    ''' </summary>
+    Public Function InfFacturasSinCheque(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal ordenDesde As String, ByVal ordenHasta As String,
+                                         ByVal proveedorDesde As String, ByVal proveedorHasta As String, ByVal condicion As String, ByVal titulo As String, ByVal tipo As Byte) As DataSet
+        Dim cheque As String = "EXISTS (SELECT 1 FROM ORDENPAGOCHEQUE OC WHERE OC.NROORDEN = OP.NROORDEN)"
+        Return LlenarInforme("FacturasSinCheque", "SELECT RTRIM(P.NUMPROVEEDOR) AS NUMPROVEEDOR, LTRIM(RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, ''))) AS PROVEEDOR, " &
+            "RTRIM(C.NUMCOMPRA) AS NUMCOMPRA, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS FECHACOMPRA, OP.NROORDEN, CONVERT(VARCHAR(10), OP.FECORDEN, 103) AS FECORDEN, " &
+            "ISNULL(C.TOTALCOMPRA, 0) AS TOTALCOMPRA, ISNULL((SELECT SUM(SALDOCUOTA) FROM FACTURAPAGAR FP WHERE FP.CODCOMPRA = C.CODCOMPRA), 0) AS SALDO " &
+            "FROM COMPRAS C INNER JOIN ORDENPAGO OP ON OP.CODCOMPRA = C.CODCOMPRA INNER JOIN PROVEEDOR P ON P.CODPROVEEDOR = C.CODPROVEEDOR " &
+            "WHERE C.CODEMPRESA = @EMPRESA AND " & If(tipo = 1, "NOT " & cheque, cheque & " AND ISNULL((SELECT SUM(SALDOCUOTA) FROM FACTURAPAGAR FP WHERE FP.CODCOMPRA = C.CODCOMPRA), 0) > 0") &
+            " " & condicion & " ORDER BY P.NUMPROVEEDOR, C.FECHACOMPRA", "TITULO", titulo, "DESDEPROVEEDOR", proveedorDesde, "HASTAPROVEEDOR", proveedorHasta)
+    End Function
+
+    ''' <summary>Ubicación de Productos: where each product (one, codProducto, or all when 0) stands in each branch.</summary>
+    Public Function InfUbicacionProducto(ByVal codProducto As Long) As DataSet
+        Return LlenarInforme("UbicacionProducto", "SELECT RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, " &
+            "RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(ISNULL(PS.UBICACION, '')) AS UBICACION FROM PRODUCTOSUCURSAL PS INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = PS.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PS.CODSUCURSAL WHERE P.CODEMPRESA = @EMPRESA AND ISNULL(PS.UBICACION, '') <> '' AND (@PRODUCTO = 0 OR P.CODPRODUCTO = @PRODUCTO) " &
+            "ORDER BY P.CODIGOBARRA, S.NUMSUCURSAL", "@PRODUCTO", codProducto)
+    End Function
+
 End Class
 End Namespace

@@ -286,7 +286,7 @@ Partial Public Class AjustesProduccion
         End If
 
         If MsgBox("¿Desea eliminar este comprobante?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Ajuste") = MsgBoxResult.Yes Then
-            If sentAjustesProduccion.Eliminar(Val(TextBox1.Text), Val(TextBox2.Tag), detAjustes, aumentaStock, EmpCodigo, TextBox3.Tag, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TxtMoneda12.TxtMonedaBase, Fecha1.FechaCadena, TextBox6.Tag, UsuCodigo, Textbox4.Text, TextBox5.Tag) = True Then
+            If sentAjustesProduccion.Eliminar(CLng(Val(TextBox1.Text)), CLng(Val(TextBox2.Tag)), detAjustes, aumentaStock, EmpCodigo, CLng(TextBox3.Tag), TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TxtMoneda12.TxtMonedaBase, Fecha1.FechaCadena, CLng(TextBox6.Tag), UsuCodigo, Textbox4.Text, TextBox5.Tag) = True Then
                 Mensaje("Registro eliminado correctamente", WinPopup1)
                 Call Limpiar()
                 CargarDatos = True

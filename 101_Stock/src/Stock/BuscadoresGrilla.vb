@@ -55,6 +55,24 @@ Partial Public Class BuscadoresGrilla
             Return resultado
         End Get
     End Property
+
+    ''' <summary>
+    ''' The rows picked in the list: the current one and those selected with Ctrl or Shift, as
+    ''' CODIGO, NUMCODIGO and DESCRIPCION.
+    ''' </summary>
+    Public ReadOnly Property Seleccionados() As DataTable
+        Get
+            Dim tabla As New DataTable("Seleccionados")
+            tabla.Columns.Add("CODIGO") : tabla.Columns.Add("NUMCODIGO") : tabla.Columns.Add("DESCRIPCION")
+            If dtResultado Is Nothing OrElse dgResultado.DataSource Is Nothing Then Return tabla
+            For i As Integer = 0 To dtResultado.DefaultView.Count - 1
+                If dgResultado.IsSelected(i) OrElse i = dgResultado.CurrentRowIndex Then
+                    tabla.Rows.Add(dgResultado.Item(i, 0).ToString.Trim, dgResultado.Item(i, 1).ToString.Trim, dgResultado.Item(i, 2).ToString.Trim)
+                End If
+            Next
+            Return tabla
+        End Get
+    End Property
 #End Region
 
 

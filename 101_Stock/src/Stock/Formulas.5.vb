@@ -191,5 +191,14 @@ Partial Public Class formulas
 
     End Sub
 
+    ''' <summary>
+    ''' The cost report of the formula on screen (Reportes.impFormula): opcion 1 after the quantity to
+    ''' produce and the sale price (Crear Informes), opcion 0 after the currency of the panel; both
+    ''' print the formula's lines at the products' average cost.
+    ''' </summary>
+    Private Sub InformesFormulas(ByVal opcion As Integer)
+        Principal.MostrarInforme(New Reportes.impFormula, Principal.informe.ImpFormula(CLng(Val(TextBox1.Text)), candecimales, 0))
+    End Sub
+
 End Class
 End Namespace

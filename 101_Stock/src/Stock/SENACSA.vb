@@ -6,7 +6,7 @@ Namespace Stock
 ''' </summary>
 Partial Public Class SENACSA
     Inherits System.Windows.Forms.Form
-    Dim SentTransferencias As New SentTransferencias.Transferencias
+    Dim SentTransferencias As New SentTransferencias.TransferenciasBalanceado
     Dim CargarDatos As Boolean = True
     ''' <summary>
     ''' dtDescripcion holds the merged lines shown in dgDetalle and passed to the report.

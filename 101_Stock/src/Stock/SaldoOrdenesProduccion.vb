@@ -680,5 +680,10 @@ Partial Public Class SaldoOrdenesProduccion
         Combobox2.Items.Add("Saldo en Ordenes de Producción")
         Combobox2.Items.Add("Apellido y Nombre de Proveedor")
     End Sub
+    ''' <summary>The lines of the production orders of the ranges with their balance, in the report viewer.</summary>
+    Private Sub Informes()
+        Principal.MostrarInforme(New infSaldoOrdenesProduccion, Principal.informe.InfSaldoOrdenesProduccion(condiciones, Orden))
+    End Sub
+
 End Class
 End Namespace

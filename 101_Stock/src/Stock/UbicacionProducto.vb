@@ -663,5 +663,10 @@ Partial Public Class UbicacionProducto
     Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
 
     End Sub
+    ''' <summary>Where the product on screen (all products when none) stands in each branch, in the report viewer.</summary>
+    Private Sub InformeUbicacionProducto()
+        Principal.MostrarInforme(New infUbicacionProducto, Principal.informe.InfUbicacionProducto(CLng(Val(TextBox1.Tag & ""))))
+    End Sub
+
 End Class
 End Namespace

@@ -11,6 +11,8 @@ Module MdBuscador
     Public Campo2_clave As String
     Public Campo3_clave As String
     Public Campo4_clave As String
+    ''' <summary>The rows picked in the last lookup (CODIGO, NUMCODIGO, DESCRIPCION), empty when it was cancelled.</summary>
+    Public Seleccion_tablas As New DataTable
     ''' <summary>
     ''' Opens the lookup dialog modally and copies the chosen record into the module fields. It
     ''' differs from Buscar_Tabla only in having no starting search text. top limits the rows listed;
@@ -23,6 +25,7 @@ Module MdBuscador
         Dim buscador As New BuscadoresGrilla
         ' Assigning 0 to these String fields stores "0". A cancelled or closed dialog therefore
         ' leaves "0" in every field, not the previous record.
+        Seleccion_tablas = New DataTable
         Campo_clave_tablas = 0
         Campo_numero_tablas = 0
         Campo_descripcion_tablas = 0
@@ -57,10 +60,24 @@ Module MdBuscador
             Campo2_clave = paramts.Campo2
             Campo3_clave = paramts.Campo3
             Campo4_clave = paramts.Campo4
+            Seleccion_tablas = buscador.Seleccionados
         End If
         ' A form shown with ShowDialog is not disposed when it closes, so it is released here.
         buscador.Dispose()
     End Sub
+
+    ''' <summary>
+    ''' The lookup in which several rows may be picked (Productos en Falta's Multiple): the rows
+    ''' picked, as Seleccion_tablas; top is the callers' "TOP n".
+    ''' </summary>
+    Public Function Buscar_Tabla_Modificable(ByVal nombre_tabla As String, ByVal nombre_campo_descripcion As String, ByVal nombre_campo_codigo As String, ByVal nombre_campo_numcodigo As String, _
+                            ByVal Titulo_Buscador As String, ByVal sentencia_where As String, ByVal top As String, ByVal group_by As String, ByVal having As String, _
+                            ByVal opCampo1 As String, ByVal opCampo1Text As String, ByVal opCampo2 As String, ByVal opCampo2Text As String, ByVal opCampo3 As String, ByVal opCampo3Text As String, _
+                            ByVal opCampo4 As String, ByVal opCampo4Text As String) As DataTable
+        Buscar_Tabla_Ultimo(nombre_tabla, nombre_campo_descripcion, nombre_campo_codigo, nombre_campo_numcodigo, Titulo_Buscador, sentencia_where, group_by, having, _
+                            opCampo1, opCampo1Text, opCampo2, opCampo2Text, opCampo3, opCampo3Text, opCampo4, opCampo4Text, top.ToUpper.Replace("TOP", "").Trim)
+        Return Seleccion_tablas
+    End Function
 
     ''' <summary>
     ''' Same as Buscar_Tabla_Ultimo, plus PrimerasPalabras, which is passed to the dialog as its

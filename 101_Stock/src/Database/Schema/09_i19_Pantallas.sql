@@ -1,0 +1,8 @@
+-- The tables the A-U screens (issue 19) read and write that no other file declares.
+
+-- Productos en Falta (MDIStock2.13): the products marked missing in a branch, FALTA 1 while they are.
+CREATE TABLE FALTA_PROD (
+    CODPRODUCTO NUMERIC(18,0) NOT NULL, CODUSUARIO NUMERIC(18,0), CODEMPRESA NUMERIC(18,0), CODSUCURSAL NUMERIC(18,0),
+    FECHAFALTA DATETIME, FALTA INT
+)
+GO
