@@ -176,4 +176,14 @@ Partial Public Class Funcion
         End Try
     End Function
 
+    ''' <summary>
+    ''' The values of a column of a table for a list (the combo boxes), under Descripcion: the rows
+    ''' whose condition column meets the value; the condition ends in its operator's first sign
+    ''' ("DESTIPOCLIENTE !" for all but that value).
+    ''' </summary>
+    Public Function RetornaListaComboBox(ByVal campo As String, ByVal tabla As String, ByVal condicion As String, ByVal valor As String, ByVal codEmpresa As Long) As DataTable
+        Return Tabla_Parametros("SELECT DISTINCT RTRIM(" & campo & ") AS Descripcion FROM " & tabla & " WHERE " & condicion & "= @VALOR AND CODEMPRESA = @EMPRESA ORDER BY 1",
+                                "@VALOR", If(valor, ""), "@EMPRESA", codEmpresa)
+    End Function
+
 End Class

@@ -36,4 +36,15 @@ Partial Public Class PrecioVenta
         End Try
     End Function
 
+    ''' <summary>
+    ''' Insertar of a price given with VAT (Generación de Productos): stored net of the VAT's
+    ''' coefficient (1.1 for 10 %), rounded to the decimals.
+    ''' </summary>
+    Public Function Insertar(ByVal Codigo_Empresa As Long, ByVal Codigo_Producto As Long, ByVal Codigo_Sucursal As Long, ByVal Codigo_TipoCliente As Long, ByVal Codigo_Moneda As Long,
+                             ByVal Codigo_Prioridad As Long, ByVal Precio_Venta As String, ByVal Codigo_Usuario As Long, ByVal coheficiente As Decimal, ByVal decimales As Integer) As Boolean
+        Dim precio As Decimal = CDec(Precio_Venta)
+        If coheficiente <> 0 Then precio = Math.Round(precio / coheficiente, decimales, MidpointRounding.AwayFromZero)
+        Return Insertar(Codigo_Empresa, Codigo_Producto, Codigo_Sucursal, Codigo_TipoCliente, Codigo_Moneda, Codigo_Prioridad, precio.ToString(Globalization.CultureInfo.InvariantCulture), Codigo_Usuario)
+    End Function
+
 End Class

@@ -221,5 +221,114 @@ Partial Public Class Informes
             "ORDER BY P.CODIGOBARRA, S.NUMSUCURSAL", "@PRODUCTO", codProducto)
     End Function
 
+    ''' <summary>The sellers' commission percentages (VENDEDOR.PORCOMISION), by number (tipo 1) or by name, under the title.</summary>
+    Public Function infComisionVendedor(ByVal tipo As Integer, ByVal titulo As String) As DataSet
+        Return LlenarInforme("PorcenComiVendedor", "SELECT RTRIM(V.NUMVENDEDOR) AS CODIGO, RTRIM(V.DESVENDEDOR) AS DESCRIPCION, ISNULL(V.PORCOMISION, 0) AS PORCENTAJE " &
+            "FROM VENDEDOR V WHERE V.CODEMPRESA = @EMPRESA " & Orden(tipo, "VENDEDOR"), "TITULO", titulo)
+    End Function
+
+    ''' <summary>Generación de Promociones: the promotions that the run would renew (filtro on P).</summary>
+    Public Function infRangoPromocionesRenovar(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal filtro As String) As DataSet
+        Return Promociones(fechaDesde, fechaHasta, filtro)
+    End Function
+
+    ''' <summary>Generación de Promociones: the promotions that the run would deactivate (filtro on P).</summary>
+    Public Function infRangoPromocionesInactivar(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal filtro As String) As DataSet
+        Return Promociones(fechaDesde, fechaHasta, filtro)
+    End Function
+
+    Private Function Promociones(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal filtro As String) As DataSet
+        Return LlenarInforme("Promociones", "SELECT P.CODPROMOCION, P.NUMPROMOCION, RTRIM(PR.CODIGOBARRA) AS CODIGOBARRA, RTRIM(PR.DESPRODUCTO) AS DESPRODUCTO, P.PORCEN_DESC, " &
+            "CONVERT(VARCHAR(10), P.FECHA_INICIO, 103) AS FECHAINICIO, CONVERT(VARCHAR(10), P.FECHA_FIN, 103) AS FECHAFIN FROM PROMOCION P " &
+            "LEFT JOIN PRODUCTOS PR ON PR.CODPRODUCTO = P.CODPRODUCTO WHERE P.CODEMPRESA = @EMPRESA " & filtro & " ORDER BY P.FECHA_INICIO, P.NUMPROMOCION",
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Existencia de Productos (FichaProductos): the stock of each product in each branch of the
+    ''' ranges (condiciones on P, F, R, S and the stock, CANTIDAD), valued at the average cost when
+    ''' conCosto is 1.
+    ''' </summary>
+    Public Function InfExistenciaProductosGeneral(ByVal condiciones As String, ByVal orden As String, ByVal conCosto As Integer) As DataSet
+        Return LlenarInforme("ExistenciaProductos", "SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, " &
+            "RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, ISNULL(RTRIM(F.DESFAMILIA), '') AS DESFAMILIA, ISNULL(RTRIM(R.DESRUBRO), '') AS DESRUBRO, CANTIDAD AS EXISTENCIA, " &
+            "CASE WHEN @COSTO = 1 THEN ISNULL(P.COSTOPP, 0) ELSE 0 END AS COSTO, CASE WHEN @COSTO = 1 THEN CANTIDAD * ISNULL(P.COSTOPP, 0) ELSE 0 END AS TOTAL " &
+            "FROM PRODUCTOSUCURSAL PS INNER JOIN (SELECT CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO, CODFAMILIA, CODRUBRO, CODESTADOPRODUCTO, FECHAINGRESO, COSTOPP FROM PRODUCTOS) P " &
+            "ON P.CODPRODUCTO = PS.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PS.CODSUCURSAL LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA " &
+            "LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO WHERE P.CODEMPRESA = @EMPRESA " & condiciones & Ordenado("S.NUMSUCURSAL, CODIGOBARRA", orden), "@COSTO", conCosto)
+    End Function
+
+    ''' <summary>The transfers confirmed by an opening of inventory (donde on TRA, the transfers chosen), one row a line.</summary>
+    Public Function infControlCargaTransferencias_Obligado(ByVal donde As String, ByVal codEmpresa As Long) As DataSet
+        Return LlenarInforme("ControlCargaTransferencias", "SELECT TRA.CODTRANSFERENCIA, RTRIM(TRA.NUMTRANSFERENCIA) AS NUMTRANSFERENCIA, CONVERT(VARCHAR(10), TRA.FECHATRANSFERENCIA, 103) AS FECHA, " &
+            "RTRIM(SO.DESSUCURSAL) AS ORIGEN, RTRIM(SD.DESSUCURSAL) AS DESTINO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, TD.CANTIDADTRANFERENCIA AS CANTIDAD " &
+            "FROM TRANFERENCIA TRA INNER JOIN TRANSFERENCIASDETALLE TD ON TD.CODTRANSFERENCIA = TRA.CODTRANSFERENCIA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = TD.CODPRODUCTO " &
+            "LEFT JOIN SUCURSAL SO ON SO.CODSUCURSAL = TRA.CODSUCURSAL LEFT JOIN SUCURSAL SD ON SD.CODSUCURSAL = TRA.SUCURSALDESTINO WHERE TRA.CODEMPRESA = @EMPRESA " & donde &
+            " ORDER BY TRA.CODTRANSFERENCIA, TD.LINEANUMERO")
+    End Function
+
+    ''' <summary>
+    ''' The transfers of the automatic replenishment from the branch (origen): the last ones to the
+    ''' warehouse (deposito 1) or to the branches (0), one row a line.
+    ''' </summary>
+    Public Function infTransferenciasReposicionDistri(ByVal deposito As Long, ByVal nombre As String, ByVal origen As String, ByVal codEmpresa As String) As DataSet
+        Return LlenarInforme("TransferenciasReposicion", "SELECT TRA.CODTRANSFERENCIA, RTRIM(TRA.NUMTRANSFERENCIA) AS NUMTRANSFERENCIA, CONVERT(VARCHAR(10), TRA.FECHATRANSFERENCIA, 103) AS FECHA, " &
+            "RTRIM(SD.DESSUCURSAL) AS DESTINO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, TD.CANTIDADTRANFERENCIA AS CANTIDAD " &
+            "FROM TRANFERENCIA TRA INNER JOIN TRANSFERENCIASDETALLE TD ON TD.CODTRANSFERENCIA = TRA.CODTRANSFERENCIA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = TD.CODPRODUCTO " &
+            "LEFT JOIN SUCURSAL SD ON SD.CODSUCURSAL = TRA.SUCURSALDESTINO WHERE TRA.CODEMPRESA = @EMPRESA AND TRA.CODSUCURSAL = @ORIGEN " &
+            "AND TRA.OBSERVACION = 'TRANSFERENCIA GENERADA POR REPOSICION AUTOMATICA' AND CAST(CONVERT(VARCHAR(10), TRA.FECGRA, 112) AS DATETIME) = CAST(CONVERT(VARCHAR(10), GETDATE(), 112) AS DATETIME) " &
+            "ORDER BY TRA.CODTRANSFERENCIA, TD.LINEANUMERO", "@ORIGEN", CLng(Val(origen)), "DEPOSITO", deposito)
+    End Function
+
+    ''' <summary>
+    ''' Stock Valorizado (the Copia and Para Exportar screens): InfStockValorizado's stock of the
+    ''' ranges, from the screen's arguments after the date, in their order: 0-1 the branch range's
+    ''' texts, 14 the currency's name, 16 its code, 17 the decimals, 18 with no stock, 19 the rate,
+    ''' 23-25 the conditions and order, 26 the cost (1 the average), 30 the grouping (the title),
+    ''' 31 the stock kind (TODOS, POSITIVO, NEGATIVO, CERO).
+    ''' </summary>
+    Public Function InfStockValorizadoConOpciones(ByVal fecha As String, ByVal ParamArray valores() As Object) As DataSet
+        Dim existencia As String = CStr(If(valores(31), "")).Trim.ToUpper
+        Dim condicion As String = CStr(valores(23)) & If(existencia = "POSITIVO", " AND PS.CANTIDAD > 0 ", If(existencia = "NEGATIVO", " AND PS.CANTIDAD < 0 ", If(existencia = "CERO", " AND ISNULL(PS.CANTIDAD, 0) = 0 ", "")))
+        Return InfStockValorizado(valores(16), CStr(valores(14)), CStr(valores(19)), CInt(valores(17)), fecha, CStr(valores(0)), CStr(valores(1)), condicion, CStr(valores(24)),
+                                  CStr(valores(25)), Val(CStr(valores(26))) = 1, CBool(valores(18)) OrElse existencia = "CERO", False, CByte(Val(CStr(valores(30)))))
+    End Function
+
+    Public Function InfStockValorizadoConOpciones2(ByVal fecha As String, ByVal ParamArray valores() As Object) As DataSet
+        Return InfStockValorizadoConOpciones(fecha, valores)
+    End Function
+
+    Public Function InfStockValorizadoConOpciones2Copia(ByVal fecha As String, ByVal ParamArray valores() As Object) As DataSet
+        Return InfStockValorizadoConOpciones(fecha, valores)
+    End Function
+
+    Public Function InfStockValorizadoConOpcionesCopia(ByVal fecha As String, ByVal ParamArray valores() As Object) As DataSet
+        Return InfStockValorizadoConOpciones(fecha, valores)
+    End Function
+
+    ''' <summary>The same stock as a table, for the spreadsheet of Stock Valorizado para Exportar.</summary>
+    Public Function StockValorizadoParaExportar(ByVal fecha As String, ByVal ParamArray valores() As Object) As DataTable
+        Return InfStockValorizadoConOpciones(fecha, valores).Tables(0)
+    End Function
+
+    ''' <summary>The label of a package (bulto, its number) of a sale's delivery, printed on the printer (impBulto).</summary>
+    Public Sub ImprimirBultoBelberix(ByVal impresora As String, ByVal codVenta As Long, ByVal codSucursal As Long, ByVal bulto As Integer, ByVal codEmpresa As Long, ByVal rotar As Boolean)
+        ImprimirBulto(impresora, "SELECT RTRIM(V.NUMVENTA) AS NUMERO, LTRIM(RTRIM(ISNULL(C.APELLIDO, '')) + ' ' + RTRIM(ISNULL(C.NOMBRE, ''))) AS DESTINATARIO, RTRIM(ISNULL(C.DIRECCION, '')) AS DIRECCION, " &
+              "CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHA FROM VENTAS V LEFT JOIN CLIENTES C ON C.CODCLIENTE = V.CODCLIENTE WHERE V.CODVENTA = @CODIGO", codVenta, bulto)
+    End Sub
+
+    ''' <summary>The label of a package (bulto, its number) of a transfer, printed on the printer (impBulto).</summary>
+    Public Sub ImprimirBultoEntregaZebra(ByVal impresora As String, ByVal codTransferencia As Long, ByVal codSucursal As Long, ByVal bulto As Integer, ByVal codEmpresa As Long)
+        ImprimirBulto(impresora, "SELECT RTRIM(T.NUMTRANSFERENCIA) AS NUMERO, RTRIM(S.DESSUCURSAL) AS DESTINATARIO, '' AS DIRECCION, CONVERT(VARCHAR(10), T.FECHATRANSFERENCIA, 103) AS FECHA " &
+              "FROM TRANFERENCIA T LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = T.SUCURSALDESTINO WHERE T.CODTRANSFERENCIA = @CODIGO", codTransferencia, bulto)
+    End Sub
+
+    Private Sub ImprimirBulto(ByVal impresora As String, ByVal consulta As String, ByVal codigo As Long, ByVal bulto As Integer)
+        Dim reporte As New Stock.impBulto
+        reporte.SetDataSource(LlenarInforme("Bulto", consulta, "@CODIGO", codigo, "BULTO", bulto))
+        reporte.PrintOptions.PrinterName = impresora
+        reporte.PrintToPrinter(1, False, 0, 0)
+    End Sub
+
 End Class
 End Namespace

@@ -153,11 +153,11 @@ Partial Public Class ApoyoSocial
         Dim _Column3 As New DataColumn("Descripcion", GetType(System.String))
         Dim _Column5 As New DataColumn("Monto", GetType(System.String))
         ' Add the Columns to the Table.
-        Columna = detAjustes.Columns.Add(_Column0)
-        Columna = detAjustes.Columns.Add(_Column1)
-        Columna = detAjustes.Columns.Add(_Column3)
-        Columna = detAjustes.Columns.Add(_Column2)
-        Columna = detAjustes.Columns.Add(_Column5)
+        detAjustes.Columns.Add(_Column0)
+        detAjustes.Columns.Add(_Column1)
+        detAjustes.Columns.Add(_Column3)
+        detAjustes.Columns.Add(_Column2)
+        detAjustes.Columns.Add(_Column5)
     End Sub
     Private Sub MakeDataSet()
         ' EstadoDetalle 2 means line Linea (1-based) is being edited and is overwritten in place.

@@ -470,7 +470,7 @@ Partial Public Class AutorizacionOrden
 
         If CargarDatos = True Then
             dsRecorrer.Clear()
-            dsRecorrer = sentOrdenCompra.DsRecorrerCodigo(Principal.EmpCodigo)
+            dsRecorrer = ComoTabla(sentOrdenCompra.DsRecorrerCodigo(Principal.EmpCodigo))
             AsignarDataBinds(dsRecorrer)
             CargarDatos = False
         End If
@@ -488,7 +488,7 @@ Partial Public Class AutorizacionOrden
         TextBox1.DataBindings.Add(New Binding("Text", dslocal, "Table.codOrdencompra"))
         dsMoverAutorizacion.Dispose()
         dsMoverAutorizacion.Clear()
-        dsMoverAutorizacion = sentOrdenCompra.DsRecorrerDescripcion(Val(TextBox1.Text.Trim), Principal.EmpCodigo)
+        dsMoverAutorizacion = ComoTabla(sentOrdenCompra.DsRecorrerDescripcion(Val(TextBox1.Text.Trim)))
         TextBox17.DataBindings.Add(New Binding("Text", dsMoverAutorizacion, "Table.NUMSUCURSAL"))
         TextBox17.DataBindings.Add(New Binding("Tag", dsMoverAutorizacion, "Table.CODSUCURSAL"))
         Label31.DataBindings.Add(New Binding("Text", dsMoverAutorizacion, "Table.DESSUCURSAL"))
@@ -533,7 +533,7 @@ Partial Public Class AutorizacionOrden
     Private Sub AsignarDataBindsBuscar(ByVal parametro_busqueda As Long)
         dsMoverAutorizacion.Dispose()
         dsMoverAutorizacion.Clear()
-        dsMoverAutorizacion = sentOrdenCompra.DsRecorrerDescripcion(Val(TextBox1.Text.Trim), Principal.EmpCodigo)
+        dsMoverAutorizacion = ComoTabla(sentOrdenCompra.DsRecorrerDescripcion(Val(TextBox1.Text.Trim)))
         TextBox17.DataBindings.Add(New Binding("Text", dsMoverAutorizacion, "Table.NUMSUCURSAL"))
         TextBox17.DataBindings.Add(New Binding("Tag", dsMoverAutorizacion, "Table.CODSUCURSAL"))
         Label31.DataBindings.Add(New Binding("Text", dsMoverAutorizacion, "Table.DESSUCURSAL"))
@@ -1144,5 +1144,15 @@ Partial Public Class AutorizacionOrden
     Private Sub TextBox6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
     End Sub
+    ''' <summary>The order's rows as the screen binds them: a data set whose table is named Table.</summary>
+    Private Shared Function ComoTabla(ByVal filas As DataTable) As DataSet
+        Dim ds As New DataSet
+        If filas Is Nothing Then Return ds
+        Dim copia As DataTable = filas.Copy
+        copia.TableName = "Table"
+        ds.Tables.Add(copia)
+        Return ds
+    End Function
+
 End Class
 End Namespace

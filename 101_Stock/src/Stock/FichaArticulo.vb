@@ -645,7 +645,7 @@ Partial Public Class FichaArticulo
     Private Sub cmdLimpiar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLimpiar.Click
         Limpiar()
     End Sub
-    Private Sub cmdMostrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMostrar.Click
+    Friend Sub cmdMostrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMostrar.Click
 
         ' am runs only when Validaciones passes. condiciones and orden are rebuilt on each click,
         ' so no clause from an earlier run survives.
@@ -777,7 +777,7 @@ Partial Public Class FichaArticulo
 
     End Function
 
-    Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
+    Friend Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
         ' Validated fires after focus leaves the box. Each function returns either a message or
         ' "0", and Mensaje shows only a real message. The pair check runs from both boxes, so
         ' changing either end re-checks the range.
@@ -788,7 +788,7 @@ Partial Public Class FichaArticulo
         Mensaje(sentFuncion.descripcion_rango(TextBox2, Label7, "NUMSUCURSAL", "SUCURSAL", "DESSUCURSAL", EmpCodigo))
         Mensaje(sentFuncion.validacion_rango_informe(TextBox1, TextBox2))
     End Sub
-    Private Sub TextBox3_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox3.Validated
+    Friend Sub TextBox3_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox3.Validated
         Mensaje(sentFuncion.descripcion_rango(TextBox3, Label10, "PRODUCTOACTIVO = 1 AND CODIGOBARRA", "PRODUCTOS", "DESPRODUCTO", EmpCodigo))
         Mensaje(sentFuncion.validacion_rango_informe(TextBox3, TextBox4))
     End Sub

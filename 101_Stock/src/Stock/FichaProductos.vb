@@ -910,5 +910,13 @@ Partial Public Class FichaProductos
         End Select
     End Sub
 
+    ''' <summary>1 when the stock is shown with its cost (CheckBox1), as Validaciones leaves it.</summary>
+    Private costoGeneral As Integer
+
+    ''' <summary>The stock of the ranges by branch and product, in the report viewer.</summary>
+    Private Sub ExistenciaProductosGeneral()
+        Principal.MostrarInforme(New infExistenciaProductosGeneral, Principal.informe.InfExistenciaProductosGeneral(condiciones, orden, costoGeneral))
+    End Sub
+
 End Class
 End Namespace

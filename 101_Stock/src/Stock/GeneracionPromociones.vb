@@ -581,5 +581,8 @@ Partial Public Class GeneracionPromociones
         End If
         Return valor.Replace("'", "''")
     End Function
+    ''' <summary>How many promotions the last run renewed.</summary>
+    Private generado As Integer
+
 End Class
 End Namespace

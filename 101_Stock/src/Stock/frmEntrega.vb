@@ -7,7 +7,7 @@ Partial Public Class frmEntrega
     Sub New()
         InitializeComponent()
     End Sub
-    Public sentEntrega As New sentEntregaMercaderia.EntregaMercaderia()
+    Public sentEntrega As New SentEntregaMercaderiaManualDE.EntregaMercaderiaManualDE()
     Public dtItems As DataTable
     Public sentControlador As New SentControlador.SentControlador()
     Dim _codigoBarra As String = ""

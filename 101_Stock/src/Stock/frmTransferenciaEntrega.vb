@@ -15,7 +15,7 @@ Partial Public Class frmTransferenciaEntrega
 
     Public dtItems As DataTable
     Private dr As SqlDataReader
-    Public sentEntrega As New sentEntregaMercaderia.EntregaMercaderia
+    Public sentEntrega As New SentEntregaMercaderiaManualDE.EntregaMercaderiaManualDE
     Private sentFuncion As New Funcion.Funcion
     Private ds As New DataSet
     ''' <summary>
