@@ -1,3 +1,7 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Xml
+
 Namespace Stock
 Partial Module Principal
 
@@ -18,6 +22,21 @@ Partial Module Principal
     Public Sub CargarConfiguracionesDE()
         FacturacionElectronica.Configuracion.EmpCodigo = CShort(EmpCodigo)
         FacturacionElectronica.Configuracion.config = Nothing
+    End Sub
+
+    ''' <summary>The folder the scale's price file is exported to (Configurar Destino Báscula).</summary>
+    Public DestinoTXT As String
+
+    ''' <summary>
+    ''' Reads the scale's export folder, key DestinoTXT of ElriVo2.xml's Usuario section beside the
+    ''' program, which Configurar Destino Báscula writes.
+    ''' </summary>
+    Public Sub LeerDirExportacion()
+        Dim xmlDoc As New XmlDocument()
+        xmlDoc.Load(Path.GetDirectoryName([Assembly].GetExecutingAssembly().Location) & "\ElriVo2.xml")
+        For Each nodo As XmlNode In xmlDoc("configuration")("Usuario")
+            If nodo.Name = "add" AndAlso nodo.Attributes.GetNamedItem("key").Value = "DestinoTXT" Then DestinoTXT = nodo.Attributes.GetNamedItem("value").Value
+        Next
     End Sub
 
     ''' <summary>

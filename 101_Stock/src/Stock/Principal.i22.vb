@@ -11,12 +11,15 @@ Partial Module Principal
     ''' </summary>
     Public CodApertura As Int64
 
-    ''' <summary>The scale's folders: the one its sales are read from and the one its price file is written to.</summary>
-    Public DirOrigen, DirDestino As String
+    ''' <summary>
+    ''' The scale's folders: the one its sales are read from, the one its price file is written to, and
+    ''' the one the weighing scale (Configurar Báscula) leaves its files in.
+    ''' </summary>
+    Public DirOrigen, DirDestino, DirBascula As String
 
     ''' <summary>
     ''' Reads the scale's folders (keys DirOrigen and DirDestino of ElriVo.xml's Usuario section, which
-    ''' Configurar Balanza writes); a missing key leaves its folder as it was.
+    ''' Configurar Balanza and Configurar Báscula write); a missing key leaves its folder as it was.
     ''' </summary>
     Public Sub LeerDirActual()
         Dim xmlDoc As New XmlDocument()
@@ -25,6 +28,7 @@ Partial Module Principal
             If nodo.Name = "add" Then
                 If nodo.Attributes.GetNamedItem("key").Value = "DirOrigen" Then DirOrigen = nodo.Attributes.GetNamedItem("value").Value
                 If nodo.Attributes.GetNamedItem("key").Value = "DirDestino" Then DirDestino = nodo.Attributes.GetNamedItem("value").Value
+                If nodo.Attributes.GetNamedItem("key").Value = "DirBascula" Then DirBascula = nodo.Attributes.GetNamedItem("value").Value
             End If
         Next
     End Sub
