@@ -15,7 +15,7 @@ Partial Public Class ClienteMostradorUnifWeb
     Dim objClientes As New SentClientes.Clientes
     Dim ann As New Funcion.Sistema
     Dim CargarDatos As Boolean = True
-    Dim ds As New DataSet
+    Dim ds As New DataTable
     Dim DsMover As New DataSet
     Dim codPlanCuenta, codZona, codCobrador, codVendedor, codTipoCliente As String
     Dim Color1, Color2 As String

@@ -24,6 +24,11 @@ Partial Module Principal
         FacturacionElectronica.Configuracion.config = Nothing
     End Sub
 
+    ''' <summary>The table RUC_SET checks a new RUC against, which the counter's customer screen sets before it opens it.</summary>
+    Public TABLACONSUTARUC As String
+    ''' <summary>The number of the counter customer just saved (ClienteMostradorFE), for the screen that opened it.</summary>
+    Public CODIGOCLIENTESSSS As String
+
     ''' <summary>The folder the scale's price file is exported to (Configurar Destino Báscula).</summary>
     Public DestinoTXT As String
 
