@@ -199,7 +199,7 @@ Partial Public Class DebitosClientes
             TxtMoneda5.DataBindings.Clear()
             dtsIvaPredeterminada = sentFuncion.Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", Principal.EmpCodigo, "PRIORIDAD")
             TextBox9.DataBindings.Add(New Binding("Text", dtsIvaPredeterminada, "Table.CODIVA"))
-            dtsIva = SentIva.DsRecorrerDescripcion(Val(TextBox9.Text), Principal.EmpCodigo)
+            dtsIva = SentIva.DsRecorrerDescripcion2(Val(TextBox9.Text), Principal.EmpCodigo)
             TxtMoneda4.DataBindings.Add(New Binding("Text", dtsIva, "Table.PORCENTAJEIVA"))
             TxtMoneda5.DataBindings.Add(New Binding("Text", dtsIva, "Table.COHEFICIENTE"))
             ' The coefficient is copied into iva before its binding is cleared. The box keeps the
