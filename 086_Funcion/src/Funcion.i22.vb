@@ -22,4 +22,18 @@ Partial Public Class Funcion
                                 "@VENDEDOR", Val(codigo_vendedor))
     End Function
 
+    ''' <summary>Exports the report as a PDF of that name into the folder; returns the file's path.</summary>
+    Public Function ExportToPDF(ByVal reporte As CrystalDecisions.CrystalReports.Engine.ReportDocument, ByVal nombreArchivo As String, ByVal carpeta As String) As String
+        Dim ruta As String = IO.Path.Combine(carpeta, nombreArchivo)
+        reporte.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, ruta)
+        Return ruta
+    End Function
+
+    ''' <summary>Writes the XML text as a file of that name into the folder; returns the file's path.</summary>
+    Public Function ExportXMLToFile(ByVal contenido As String, ByVal nombreArchivo As String, ByVal carpeta As String) As String
+        Dim ruta As String = IO.Path.Combine(carpeta, nombreArchivo)
+        IO.File.WriteAllText(ruta, contenido)
+        Return ruta
+    End Function
+
 End Class

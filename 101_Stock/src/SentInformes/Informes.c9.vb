@@ -24,6 +24,12 @@ Partial Public Class Informes
     ''' (Numero1-3), rounded to decimales.
     ''' </summary>
     Public Function ImpCompra(ByVal codCompra As Long, ByVal decimales As Integer) As DataSet
+        Return ImpCompra("", empCodigo, empDescripcion, 0, "", codCompra, decimales)
+    End Function
+
+    ''' <summary>The same purchase with the company and branch that the screen names (Emisión de Etiquetas).</summary>
+    Public Function ImpCompra(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long,
+                              ByVal desSucursal As String, ByVal codCompra As Long, ByVal decimales As Integer) As DataSet
         Dim cabecera As String = "SELECT @EMPRESADES AS Campo1, RTRIM(S.DESSUCURSAL) AS Campo2, RTRIM(RTRIM(P.APELLIDO) + ' ' + RTRIM(P.NOMBRE)) AS Campo3, " &
               "RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS Campo4, RTRIM(C.NUMCOMPRA) AS Campo5, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS Campo6, " &
               "RTRIM(ISNULL(M.DESMONEDA, '')) AS Campo7, C.TOTALEXENTA AS Numero1, C.TOTALGRAVADA AS Numero2, C.TOTALIVA AS Numero3, C.TOTALCOMPRA AS Numero4 " &
@@ -32,7 +38,7 @@ Partial Public Class Informes
         Dim detalle As String = "SELECT RTRIM(P.CODIGOBARRA) AS Campo1, RTRIM(P.DESPRODUCTO) AS Campo2, D.CANTIDADCOMPRA AS Numero1, ROUND(D.COSTOBRUTO, @DECIMALES) AS Numero2, " &
               "ROUND(D.CANTIDADCOMPRA * D.COSTOBRUTO, @DECIMALES) AS Numero3 FROM COMPRASDETALLE D INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
               "WHERE D.CODCOMPRA = @CODIGO ORDER BY D.LINEANUMERO"
-        Return Comprobante("", cabecera, detalle, empCodigo, empDescripcion, "", codCompra, decimales)
+        Return Comprobante(esquema, cabecera, detalle, codEmpresa, desEmpresa, desSucursal, codCompra, decimales)
     End Function
 
 End Class

@@ -1355,6 +1355,10 @@ Partial Public Class EmisionEtiquetas
     End Sub
     Private Sub TxtMoneda11_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
+    ''' <summary>Prints the purchase chosen (PrintReport) on the printer the dialog names.</summary>
+    Private Sub ImprimirEtiquetas()
+        If PrintDialog1.ShowDialog = DialogResult.OK Then PrintReport(PrintDialog1.PrinterSettings.PrinterName)
+    End Sub
     'para imprimir
     Private Sub PrintReport(ByVal printerName As String)
         Dim rptdocument As New impCompraCosto

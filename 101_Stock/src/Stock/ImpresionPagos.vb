@@ -564,7 +564,7 @@ Partial Public Class ImpresionPagos
 
         strApp = strApp + "\DsBalance.xsd"
 
-        rptdoc.SetDataSource(sentInforme.impFacturaNuevoFormato2(strApp, EmpCodigo, EmpDescripcion, SucCodigo, SucDescripcion, codVenta, canDecimales))
+        rptdoc.SetDataSource(sentInforme.impFacturaNuevoFormato(strApp, EmpCodigo, EmpDescripcion, SucCodigo, SucDescripcion, codVenta, canDecimales))
 
         Dim nombreArchivo As String = ""
         Dim NroFactura As String = ""

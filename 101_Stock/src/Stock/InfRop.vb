@@ -655,5 +655,19 @@ Partial Public Class InfRop
             Me.TextBox1.Focus()
       End Select
    End Sub
+   ''' <summary>
+   ''' Shows the report of the ranges (condiciones, built by ArmarCondicion) in a new viewer, the
+   ''' patients ordered by code or by name as the option chosen.
+   ''' </summary>
+   Private Sub infRop()
+      orden = If(FlatRadioButton6.Checked, "PACIENTE", "C.NUMCLIENTE")
+      Ver = New VerInformes
+      reporte = New Reportes.infRop
+      reporte.SetDataSource(SentInformes.InfRop(lblDescripSucursalDesde.Text, lblDescripSucursalHasta.Text, Fecha1.FechaCadena, Fecha2.FechaCadena, Label6.Text, Label5.Text, condiciones, orden))
+      Ver.MyCrystalReportViewer1.DisplayGroupTree = False
+      Ver.MyCrystalReportViewer1.ReportSource = reporte
+      Ver.WindowState = FormWindowState.Maximized
+      Ver.Show()
+   End Sub
 End Class
 End Namespace
