@@ -15,7 +15,8 @@ Partial Public Class Funcion
         Return Lista("SELECT CODEMPRESA AS CODIGO, RTRIM(DESEMPRESA) AS NOMBRE FROM EMPRESA ORDER BY CODEMPRESA")
     End Function
 
-    Private Function Lista(ByVal consulta As String, ByVal ParamArray parametros() As Object) As DataSet
+    ''' <summary>The rows of the query (name and value pairs bound) as table "Table" of a DataSet.</summary>
+    Public Function Lista(ByVal consulta As String, ByVal ParamArray parametros() As Object) As DataSet
         Dim ds As New DataSet
         Dim dt As DataTable = Tabla_Parametros(consulta, parametros)
         dt.TableName = "Table"

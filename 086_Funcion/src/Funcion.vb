@@ -220,7 +220,7 @@ Partial Public Class Funcion
     ''' <summary>
     ''' Runs a query on its own connection with the given name and value pairs bound.
     ''' </summary>
-    Private Function Tabla_Parametros(ByVal consulta As String, ByVal ParamArray parametros() As Object) As DataTable
+    Public Function Tabla_Parametros(ByVal consulta As String, ByVal ParamArray parametros() As Object) As DataTable
         Dim aux As New BD.ABD
         Dim conn = aux.Abrir()
         Try

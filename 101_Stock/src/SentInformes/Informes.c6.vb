@@ -137,13 +137,10 @@ Partial Public Class Informes
     End Function
 
     ''' <summary>
-    ''' Ficha del Artículo: every movement of the products of the ranges (condiciones on S, P, F, L,
-    ''' R) between the dates, purchases, sales, adjustments and transfers out and in, with what came
-    ''' in and what went out, by branch, product and date.
+    ''' Each movement of a product's stock (purchases, sales, adjustments, transfers out and in) of the company
+    ''' (@EMPRESA): its branch, product, date, kind, number and the quantity that came in or went out.
     ''' </summary>
-    Public Function InfFichaArticulo(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
-                                     ByVal condiciones As String, ByVal orden As String) As DataSet
-        Dim movimientos As String = "SELECT C.CODSUCURSAL, D.CODPRODUCTO, C.FECHACOMPRA AS FECHA, 'COMPRA' AS MOVIMIENTO, C.NUMCOMPRA AS NUMERO, D.CANTIDADCOMPRA AS ENTRADA, 0 AS SALIDA " &
+    Private Const MovimientosProducto As String = "SELECT C.CODSUCURSAL, D.CODPRODUCTO, C.FECHACOMPRA AS FECHA, 'COMPRA' AS MOVIMIENTO, C.NUMCOMPRA AS NUMERO, D.CANTIDADCOMPRA AS ENTRADA, 0 AS SALIDA " &
             "FROM COMPRAS C INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA WHERE C.CODEMPRESA = @EMPRESA UNION ALL " &
             "SELECT V.CODSUCURSAL, D.CODPRODUCTO, V.FECHAVENTA, 'VENTA', V.NUMVENTA, 0, D.CANTIDADVENTA " &
             "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA WHERE V.CODEMPRESA = @EMPRESA UNION ALL " &
@@ -153,9 +150,17 @@ Partial Public Class Informes
             "FROM TRANFERENCIA T INNER JOIN TRANSFERENCIASDETALLE D ON D.CODTRANSFERENCIA = T.CODTRANSFERENCIA WHERE T.CODEMPRESA = @EMPRESA UNION ALL " &
             "SELECT T.SUCURSALDESTINO, D.CODPRODUCTO, T.FECHATRANSFERENCIA, 'TRANSFERENCIA RECIBIDA', T.NUMTRANSFERENCIA, D.CANTIDADTRANFERENCIA, 0 " &
             "FROM TRANFERENCIA T INNER JOIN TRANSFERENCIASDETALLE D ON D.CODTRANSFERENCIA = T.CODTRANSFERENCIA WHERE T.CODEMPRESA = @EMPRESA"
+
+    ''' <summary>
+    ''' Ficha del Artículo: every movement of the products of the ranges (condiciones on S, P, F, L,
+    ''' R) between the dates, purchases, sales, adjustments and transfers out and in, with what came
+    ''' in and what went out, by branch, product and date.
+    ''' </summary>
+    Public Function InfFichaArticulo(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                     ByVal condiciones As String, ByVal orden As String) As DataSet
         Return LlenarInforme("FichaArticulo", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, " &
             "MV.FECHA AS ORDENFECHA, CONVERT(VARCHAR(10), MV.FECHA, 103) AS FECHA, MV.MOVIMIENTO, RTRIM(MV.NUMERO) AS NUMERO, MV.ENTRADA, MV.SALIDA " &
-            "FROM (" & movimientos & ") MV INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = MV.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = MV.CODSUCURSAL " &
+            "FROM (" & MovimientosProducto & ") MV INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = MV.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = MV.CODSUCURSAL " &
             "LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
             "WHERE 1 = 1 " & If(fechaDesde = "", "", "AND MV.FECHA >= CAST(@DESDE AS DATETIME) ") & If(fechaHasta = "", "", "AND MV.FECHA <= CAST(@HASTA AS DATETIME) ") & condiciones &
             Ordenado("S.NUMSUCURSAL, CODIGO, ORDENFECHA", orden),

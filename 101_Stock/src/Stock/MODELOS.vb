@@ -501,5 +501,10 @@ Partial Public Class MODELOS
             Exit Sub
         End If
     End Sub
+
+    ''' <summary>The list of the models, by number, in the report viewer.</summary>
+    Private Sub infModelos()
+        VerListado(informe.infModelos(1, "Listado de Modelos"))
+    End Sub
 End Class
 End Namespace

@@ -408,5 +408,10 @@ Partial Public Class MarcasActivas
         End If
         Return True
     End Function
+
+    ''' <summary>The lines with stock in the branch and range of ArmarCondicion1, in the report viewer.</summary>
+    Private Sub infMarcasActivas()
+        VerListado(informe.infMarcasActivas(Condiciones, "Listado de Marcas Activas"))
+    End Sub
 End Class
 End Namespace

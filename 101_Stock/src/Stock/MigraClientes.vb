@@ -167,7 +167,7 @@ Partial Public Class MigraClientes
         Texto()
         Limpiar()
         AsignarEventos(Me)
-        Principal.Configuraciones()
+        Principal.CargarConfiguraciones()
         Me.Text = "Proceso de Exportacion/Importacion"
         conectar.Conectar()
     End Sub

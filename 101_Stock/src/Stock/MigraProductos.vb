@@ -295,7 +295,7 @@ Partial Public Class MigraProductos
         Limpiar()
 
         AsignarEventos(Me)
-        Configuraciones()
+        CargarConfiguraciones()
         Me.Text = "Proceso de Exportacion/Importacion"
         conectar.Conectar()
 

@@ -9,7 +9,7 @@ Partial Public Class ModDebito
 #Region "********************Funciones, Procedimientos************************"
     Dim sentFuncion As New Funcion.Funcion
     Dim sentfuncion2 As New Funcion.Cadenas
-    Dim sentVentas As New Ventas
+    Dim sentVentas As New SentVentas.Ventas
     Dim CargarDatos As Boolean = True
     ''' <summary>
     ''' This holds the list of debit sales that is navigated. The current row's codventa drives
@@ -539,5 +539,10 @@ Partial Public Class ModDebito
         TxtMoneda52.Text = Math.Round(Val(TxtMoneda51.Text.Replace(".", "").Replace(",", ".")) / 11)
         TxtMoneda52.TextoText(TxtMoneda52.Text)
     End Sub
+
+    ''' <summary>The kind of sales that the screen moves through, as Ventas' lists of codes take it (tipoprecio).</summary>
+    Private Enum cmdVentas
+        Debito = 1
+    End Enum
 End Class
 End Namespace

@@ -1092,5 +1092,10 @@ Partial Public Class ModPrecioVenta
     Private Sub dGdetalle_Navigate(ByVal sender As Object, ByVal ne As System.Windows.Forms.NavigateEventArgs) Handles dGdetalle.Navigate
 
     End Sub
+
+    ''' <summary>Every stock movement of the product shown, in the report viewer.</summary>
+    Private Sub InformeMovimientoProducto()
+        MostrarInforme(New Reportes.infFichaArticulo, informe.InfFichaArticulo("", "", "", "", "AND P.CODPRODUCTO = " & Val(TextBox1.Tag), ""))
+    End Sub
 End Class
 End Namespace

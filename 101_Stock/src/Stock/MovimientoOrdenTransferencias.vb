@@ -928,5 +928,13 @@ Partial Public Class MovimientoOrdenTransferencias
     Private Sub Label22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label22.Click
 
     End Sub
+
+    ''' <summary>
+    ''' Shows the lines of the order transfers of the ranges (condiciones) in the currency of
+    ''' ComboBox7, at its last rate, in the order that ArmarOrden built.
+    ''' </summary>
+    Public Sub MovimientoAjustes()
+        MostrarInforme(New Reportes.infMovimientoTransferencias, informe.InfMovimientoOrdenTransferencias(moneda_informe, ComboBox7.Text, "", CANDECIMALESIMPORTE, TextBox15.Text, TextBox16.Text, condiciones, orden))
+    End Sub
 End Class
 End Namespace

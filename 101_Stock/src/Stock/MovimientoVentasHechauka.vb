@@ -705,5 +705,11 @@ Partial Public Class MovimientoVentasHechauka
     Private Sub GroupBox2_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox2.Enter
 
     End Sub
+
+    ''' <summary>The sales and returns of the dates and branches (ArmarCondicion) in the currency and rate typed.</summary>
+    Private Sub InformeMovimientoVentas()
+        MostrarInforme(New Reportes.infMovimientoVentados, informe.InfMovimientoVentasHechauka(TextBox1.Tag, Label23.Text, TxtMoneda1.Text, canDecimales, TextBox2.Text, TextBox13.Text,
+                                                                                        condiciones, condicioneshechauka, condicionesDevoluciones))
+    End Sub
 End Class
 End Namespace

@@ -972,5 +972,10 @@ Partial Public Class MovimientosReferencia
 
     End Sub
 
+
+    ''' <summary>The movements of the products of the ranges (condiciones) between the dates of TextBox15 and TextBox16.</summary>
+    Private Sub FichaArticulo()
+        MostrarInforme(New Reportes.infFichaArticulo, informe.InfMovimientosReferencia(Label6.Text, Label7.Text, TextBox15.Text.Trim, TextBox16.Text.Trim, condiciones))
+    End Sub
 End Class
 End Namespace

@@ -650,5 +650,10 @@ Partial Public Class Obra
     Private Sub TextBox3_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox3.TextChanged
 
     End Sub
+
+    ''' <summary>The list of the works, by number, in the report viewer.</summary>
+    Public Sub InformePlanModelo()
+        VerListado(informe.infObra(1, "Listado de Obras"))
+    End Sub
 End Class
 End Namespace
