@@ -56,6 +56,7 @@ Partial Public Class Importform
 
         ' These are character codes: 9 is a tab and 44 is a comma. The option buttons pick which
         ' one LoadImportfields splits on.
+        Dim delimit As Integer
         If TabOpt.Checked = True Then delimit = 9 Else delimit = 44
         LoadImportfields(Trim(FromFileBox.Text), I, Val(FieldsBox.Text), delimit)
 

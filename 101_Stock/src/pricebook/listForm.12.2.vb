@@ -38,7 +38,7 @@ Partial Public Class listForm
 
         Listall.Focus()
     End Sub
-    Private Sub grafhsalescatBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub grafhsalescatBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grafhsalescatBut.Click
         If Listall.Items.Count = 0 Then MsgBox("No Items In List ") : Exit Sub
         CNT = 0
 
@@ -300,7 +300,7 @@ Partial Public Class listForm
         Me.BringToFront()
         Listall.Focus()
     End Sub
-    Private Sub PartsSalesBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PartsSalesBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PartsSalesBut.Click
         If Listall.Items.Count = 0 Then MsgBox("No Items In List ") : Exit Sub
         CNT = 0
         If Listall.SelectedIndices.Count > 1 Then
@@ -351,7 +351,7 @@ Partial Public Class listForm
         Me.BringToFront()
         Listall.Focus()
     End Sub
-    Private Sub printCatGpBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub printCatGpBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles printCatGpBut.Click
         If Listall.Items.Count = 0 Then MsgBox("No Items In List ") : Exit Sub
 
         CNT = 0

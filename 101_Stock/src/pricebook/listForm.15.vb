@@ -7,7 +7,8 @@ Partial Public Class listForm
     ''' CNT: 1-6 prices, 7 tax, 8-11 stock counts, 12-13 text, 14-17 sizes, 18 stock, 19-21
     ''' supplier, group and category.
     ''' </summary>
-    Private Sub PricelistBoxs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles messageLabel.Click, taxLabel.Click, tradeLabel.Click, bulkLabel.Click, NormLabel.Click, OrderLabel.Click, PackLabel.Click, wsaleLabel.Click, costLabel.Click, ReorderLabel.Click, retailLabel.Click
+    Private Sub PricelistBoxs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles messageLabel.Click, taxLabel.Click, tradeLabel.Click, bulkLabel.Click, NormLabel.Click, OrderLabel.Click, PackLabel.Click, wsaleLabel.Click, costLabel.Click, ReorderLabel.Click, retailLabel.Click,
+            BuyLabel.Click, bkorderLabel.Click, WeightLabel.Click, HeightLabel.Click, WidthLabel.Click, DepthLabel.Click, ChSuppBut.Click, ChGroupBut.Click, ChCatBut.Click
 
         Dim su As Decimal
         ' The pin is asked for only when the stored pin value is non-zero. After the dialog, a

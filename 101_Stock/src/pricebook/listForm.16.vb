@@ -2,7 +2,7 @@ Namespace pricebook
 Partial Public Class listForm
     Inherits System.Windows.Forms.Form
 
-    Sub partSalesBut_Click(sender As Object, e As EventArgs)
+    Sub partSalesBut_Click(sender As Object, e As EventArgs) Handles partSalesBut.Click
 
         If Listall.Items.Count = 0 Then
 
@@ -285,7 +285,10 @@ Partial Public Class listForm
 
     End Sub
 
-    Private Sub printlistbut_Enter(sender As Object, e As EventArgs) Handles diffBut.Enter, grafhsalescatBut.Enter, diffBut.MouseEnter, grafhsalescatBut.MouseEnter
+    Private Sub printlistbut_Enter(sender As Object, e As EventArgs) Handles diffBut.Enter, grafhsalescatBut.Enter, diffBut.MouseEnter, grafhsalescatBut.MouseEnter,
+            printlistbut.Enter, printlistbut.MouseEnter, printmarkBut.Enter, printmarkBut.MouseEnter, PrintNoteBut.Enter, PrintNoteBut.MouseEnter, StkValueBut.Enter, StkValueBut.MouseEnter,
+            salesAllGraphBut.Enter, salesAllGraphBut.MouseEnter, salesSpredBut.Enter, salesSpredBut.MouseEnter, totvalueBut.Enter, totvalueBut.MouseEnter, orderbut.Enter, orderbut.MouseEnter,
+            deadBut.Enter, deadBut.MouseEnter, exitprintbut.Enter, exitprintbut.MouseEnter, grafhsalessupplierBut.MouseEnter, YearOPT3.Enter, YearOPT3.MouseEnter, yearCK.Enter, yearCK.MouseEnter, monthPanel.MouseEnter
 
         ' The help text is the Tag of whichever control was entered or hovered.
         helpbox.Text = sender.tag
@@ -298,7 +301,8 @@ Partial Public Class listForm
 
     End Sub
 
-    Private Sub savebut_Enter(sender As Object, e As EventArgs) Handles savebut.Enter, partnumCk.Enter, descripCk.Enter, catalogCk.Enter, groupCk.Enter, savebut.MouseEnter, partnumCk.MouseEnter, descripCk.MouseEnter, catalogCk.MouseEnter, groupCk.MouseEnter, findBox.MouseEnter
+    Private Sub savebut_Enter(sender As Object, e As EventArgs) Handles savebut.Enter, partnumCk.Enter, descripCk.Enter, catalogCk.Enter, groupCk.Enter, savebut.MouseEnter, partnumCk.MouseEnter, descripCk.MouseEnter, catalogCk.MouseEnter, groupCk.MouseEnter, findBox.MouseEnter,
+            BackOrderCk.Enter, BackOrderCk.MouseEnter, BuildCk.Enter, BuildCk.MouseEnter, linkCk.Enter, linkCk.MouseEnter, noteCk.Enter, noteCk.MouseEnter
 
         helpbox.Text = sender.tag
 
@@ -310,7 +314,7 @@ Partial Public Class listForm
 
     End Sub
 
-    Private Sub picBut_Click(sender As Object, e As EventArgs)
+    Private Sub picBut_Click(sender As Object, e As EventArgs) Handles picBut.Click
 
         picturePanel.Top = 0
         picturePanel.Left = 0
@@ -319,7 +323,7 @@ Partial Public Class listForm
 
     End Sub
 
-    Private Sub deadBut_Click(sender As Object, e As EventArgs)
+    Private Sub deadBut_Click(sender As Object, e As EventArgs) Handles deadBut.Click
 
         Dim Yr0 As String
 

@@ -3,7 +3,7 @@ Namespace pricebook
 Partial Public Class listForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub listForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub listForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         hotbut(1) = b1
         hotbut(2) = b2
         hotbut(3) = b3

@@ -230,7 +230,7 @@ Partial Public Class listForm
     End Sub
 
 
-    Private Sub qutstockbut_Click(sender As Object, e As EventArgs)
+    Private Sub qutstockbut_Click(sender As Object, e As EventArgs) Handles qutstockbut.Click
         PricelistBoxs_Click(sender, e)
     End Sub
 

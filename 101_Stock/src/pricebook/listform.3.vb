@@ -22,7 +22,7 @@ Partial Public Class listForm
 				For I = 1 To partarayENDI
 					' Rows with a blank part number, one starting with Chr(0), or one that is just
 					' "[" are never listed.
-					If Trim(part0(I).partnum0) <> "" And Mid$(Trim(part0(I).partnum0), 1, 1) <> Chr$(0) And Trim(part0(I).partnum0) <> "[" Then
+					If Trim(part0(I).partnum0) <> "" And Mid$(Trim(part0(I).partnum0), 1, 1) <> Chr(0) And Trim(part0(I).partnum0) <> "[" Then
 						temparayENDI = temparayENDI + 1
 						parttemp0(temparayENDI) = part0(I)
 					End If
@@ -43,7 +43,7 @@ Partial Public Class listForm
 				' with "-", so no rows are dropped by text.
 				If Trim(finddata) = "" Then finddata = "-"
 				For I = 1 To partarayENDI
-					If Trim(part0(I).partnum0) <> "" And Mid$(Trim(part0(I).partnum0), 1, 1) <> Chr$(0) And Trim(part0(I).partnum0) <> "[" Then
+					If Trim(part0(I).partnum0) <> "" And Mid$(Trim(part0(I).partnum0), 1, 1) <> Chr(0) And Trim(part0(I).partnum0) <> "[" Then
 						' Each failed filter jumps to label 50, skipping the row without listing
 						' it.
 						If suppck.Checked Then If Not Val(part0(I).SuppAct0) = findSuppNum Then GoTo 50
@@ -110,7 +110,7 @@ Partial Public Class listForm
 				temparayENDI = 0
 				If finddata = "" Then finddata = "-"
 				For I = 1 To lastarayendi
-					If Trim(parttemp0(I).partnum0) <> "" And Mid$(Trim(parttemp0(I).partnum0), 1, 1) <> Chr$(0) And Trim(parttemp0(I).partnum0) <> "[" Then
+					If Trim(parttemp0(I).partnum0) <> "" And Mid$(Trim(parttemp0(I).partnum0), 1, 1) <> Chr(0) And Trim(parttemp0(I).partnum0) <> "[" Then
 						If suppck.Checked Then If Not Val(parttemp0(I).SuppAct0) = findSuppNum Then GoTo 70
 						If catck.Checked Then If Not Val(parttemp0(I).categoryNum0) = findcatnum Then GoTo 70
 						If BackOrderCk.Checked Then If Val(parttemp0(I).backord0) = 0 Then GoTo 70

@@ -283,7 +283,7 @@ nextrec:
             ' Default roll-back key is Month*31+Day. For example, 14 March gives 3*31+14 = 107.
             ' Days never exceed 31, so each date in a year gives a distinct value, from 32 up to
             ' 403. The same value returns on the same date each year.
-            rollBkBox.Text = Trim(Str(Month(Date.Now) * 31 + Day(Date.Now))) 'give a default value
+            rollBkBox.Text = Trim(Str(Month(Date.Now) * 31 + Microsoft.VisualBasic.DateAndTime.Day(Date.Now))) 'give a default value
         End If
         rollBack = rollBkBox.Text.Trim
         ' The button stays disabled after this click. Entering rollBkBox is what enables it again.
@@ -426,7 +426,7 @@ nextrec:
     End Sub
     Private Sub rollBkBox_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles rollBkBox.Enter
         If rollBkBox.Text.Trim = "" Then
-            rollBkBox.Text = Trim(Str(Month(Date.Now) * 31 + Day(Date.Now))) 'give a default value
+            rollBkBox.Text = Trim(Str(Month(Date.Now) * 31 + Microsoft.VisualBasic.DateAndTime.Day(Date.Now))) 'give a default value
         End If
         rollBack = rollBkBox.Text.Trim
         rollBkBut.Enabled = True

@@ -55,9 +55,67 @@ Partial Class priceform
     Friend WithEvents mergeckBox9 As CheckBox
     Friend WithEvents mergeckBox8 As CheckBox
     Friend WithEvents RmPriceCk As CheckBox
+    Friend WithEvents countbox As System.Windows.Forms.Label
+    Friend WithEvents biznamelabel As System.Windows.Forms.Label
+    Friend WithEvents filenoteLabel As System.Windows.Forms.Label
+    Friend WithEvents NewfileBox As System.Windows.Forms.TextBox
+    Friend WithEvents newexitbut As System.Windows.Forms.Button
+    Friend WithEvents opt1 As System.Windows.Forms.RadioButton
+    Friend WithEvents opt2 As System.Windows.Forms.RadioButton
+    Friend WithEvents opt3 As System.Windows.Forms.RadioButton
+    Friend WithEvents Opt4 As System.Windows.Forms.RadioButton
+    Friend WithEvents Opt5 As System.Windows.Forms.RadioButton
+    Friend WithEvents Opt6 As System.Windows.Forms.RadioButton
+    Friend WithEvents Opt7 As System.Windows.Forms.RadioButton
+    Friend WithEvents Opt8 As System.Windows.Forms.RadioButton
+    Friend WithEvents opt9 As System.Windows.Forms.RadioButton
+    Friend WithEvents opt10 As System.Windows.Forms.RadioButton
+    Friend WithEvents taxfromBox As System.Windows.Forms.TextBox
+    Friend WithEvents TaxToBox As System.Windows.Forms.TextBox
+    Friend WithEvents catfromBox As System.Windows.Forms.TextBox
+    Friend WithEvents catToBox As System.Windows.Forms.TextBox
+    Friend WithEvents supFrombox As System.Windows.Forms.TextBox
+    Friend WithEvents supToBox As System.Windows.Forms.TextBox
+    Friend WithEvents rollbackBox As System.Windows.Forms.TextBox
+    Friend WithEvents saletaxck As System.Windows.Forms.CheckBox
+    Friend WithEvents gstck As System.Windows.Forms.CheckBox
+    Friend WithEvents exportPanel As System.Windows.Forms.Panel
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents filebox As System.Windows.Forms.TextBox
+    Friend WithEvents headck As System.Windows.Forms.CheckBox
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
+        Me.countbox = New System.Windows.Forms.Label()
+        Me.biznamelabel = New System.Windows.Forms.Label()
+        Me.filenoteLabel = New System.Windows.Forms.Label()
+        Me.NewfileBox = New System.Windows.Forms.TextBox()
+        Me.newexitbut = New System.Windows.Forms.Button()
+        Me.opt1 = New System.Windows.Forms.RadioButton()
+        Me.opt2 = New System.Windows.Forms.RadioButton()
+        Me.opt3 = New System.Windows.Forms.RadioButton()
+        Me.Opt4 = New System.Windows.Forms.RadioButton()
+        Me.Opt5 = New System.Windows.Forms.RadioButton()
+        Me.Opt6 = New System.Windows.Forms.RadioButton()
+        Me.Opt7 = New System.Windows.Forms.RadioButton()
+        Me.Opt8 = New System.Windows.Forms.RadioButton()
+        Me.opt9 = New System.Windows.Forms.RadioButton()
+        Me.opt10 = New System.Windows.Forms.RadioButton()
+        Me.taxfromBox = New System.Windows.Forms.TextBox()
+        Me.TaxToBox = New System.Windows.Forms.TextBox()
+        Me.catfromBox = New System.Windows.Forms.TextBox()
+        Me.catToBox = New System.Windows.Forms.TextBox()
+        Me.supFrombox = New System.Windows.Forms.TextBox()
+        Me.supToBox = New System.Windows.Forms.TextBox()
+        Me.rollbackBox = New System.Windows.Forms.TextBox()
+        Me.saletaxck = New System.Windows.Forms.CheckBox()
+        Me.gstck = New System.Windows.Forms.CheckBox()
+        Me.exportPanel = New System.Windows.Forms.Panel()
+        Me.Label40 = New System.Windows.Forms.Label()
+        Me.Label41 = New System.Windows.Forms.Label()
+        Me.filebox = New System.Windows.Forms.TextBox()
+        Me.headck = New System.Windows.Forms.CheckBox()
         Me.rollBkBut = New Button()
         Me.rollBkBox = New TextBox()
         Me.Label60 = New Label()
@@ -817,9 +875,232 @@ Partial Class priceform
         Me.newfilepanel.Size = New System.Drawing.Size(770, 160)
         Me.newfilepanel.TabIndex = 85
         '
+        'countbox
+        '
+        Me.countbox.Location = New System.Drawing.Point(12, 2042)
+        Me.countbox.Name = "countbox"
+        Me.countbox.Size = New System.Drawing.Size(120, 22)
+        Me.countbox.TabIndex = 86
+        Me.countbox.Text = "countbox"
+        '
+        'biznamelabel
+        '
+        Me.biznamelabel.Location = New System.Drawing.Point(142, 2042)
+        Me.biznamelabel.Name = "biznamelabel"
+        Me.biznamelabel.Size = New System.Drawing.Size(120, 22)
+        Me.biznamelabel.TabIndex = 87
+        Me.biznamelabel.Text = "biznamelabel"
+        '
+        'filenoteLabel
+        '
+        Me.filenoteLabel.Location = New System.Drawing.Point(272, 2042)
+        Me.filenoteLabel.Name = "filenoteLabel"
+        Me.filenoteLabel.Size = New System.Drawing.Size(120, 22)
+        Me.filenoteLabel.TabIndex = 88
+        Me.filenoteLabel.Text = "filenoteLabel"
+        '
+        'NewfileBox
+        '
+        Me.NewfileBox.Location = New System.Drawing.Point(402, 2042)
+        Me.NewfileBox.Name = "NewfileBox"
+        Me.NewfileBox.Size = New System.Drawing.Size(120, 22)
+        Me.NewfileBox.TabIndex = 89
+        '
+        'newexitbut
+        '
+        Me.newexitbut.Location = New System.Drawing.Point(532, 2042)
+        Me.newexitbut.Name = "newexitbut"
+        Me.newexitbut.Size = New System.Drawing.Size(120, 22)
+        Me.newexitbut.TabIndex = 90
+        Me.newexitbut.Text = "newexitbut"
+        '
+        'opt1
+        '
+        Me.opt1.Location = New System.Drawing.Point(12, 2070)
+        Me.opt1.Name = "opt1"
+        Me.opt1.Size = New System.Drawing.Size(120, 22)
+        Me.opt1.TabIndex = 91
+        Me.opt1.Text = "opt1"
+        '
+        'opt2
+        '
+        Me.opt2.Location = New System.Drawing.Point(142, 2070)
+        Me.opt2.Name = "opt2"
+        Me.opt2.Size = New System.Drawing.Size(120, 22)
+        Me.opt2.TabIndex = 92
+        Me.opt2.Text = "opt2"
+        '
+        'opt3
+        '
+        Me.opt3.Location = New System.Drawing.Point(272, 2070)
+        Me.opt3.Name = "opt3"
+        Me.opt3.Size = New System.Drawing.Size(120, 22)
+        Me.opt3.TabIndex = 93
+        Me.opt3.Text = "opt3"
+        '
+        'Opt4
+        '
+        Me.Opt4.Location = New System.Drawing.Point(402, 2070)
+        Me.Opt4.Name = "Opt4"
+        Me.Opt4.Size = New System.Drawing.Size(120, 22)
+        Me.Opt4.TabIndex = 94
+        Me.Opt4.Text = "Opt4"
+        '
+        'Opt5
+        '
+        Me.Opt5.Location = New System.Drawing.Point(532, 2070)
+        Me.Opt5.Name = "Opt5"
+        Me.Opt5.Size = New System.Drawing.Size(120, 22)
+        Me.Opt5.TabIndex = 95
+        Me.Opt5.Text = "Opt5"
+        '
+        'Opt6
+        '
+        Me.Opt6.Location = New System.Drawing.Point(12, 2098)
+        Me.Opt6.Name = "Opt6"
+        Me.Opt6.Size = New System.Drawing.Size(120, 22)
+        Me.Opt6.TabIndex = 96
+        Me.Opt6.Text = "Opt6"
+        '
+        'Opt7
+        '
+        Me.Opt7.Location = New System.Drawing.Point(142, 2098)
+        Me.Opt7.Name = "Opt7"
+        Me.Opt7.Size = New System.Drawing.Size(120, 22)
+        Me.Opt7.TabIndex = 97
+        Me.Opt7.Text = "Opt7"
+        '
+        'Opt8
+        '
+        Me.Opt8.Location = New System.Drawing.Point(272, 2098)
+        Me.Opt8.Name = "Opt8"
+        Me.Opt8.Size = New System.Drawing.Size(120, 22)
+        Me.Opt8.TabIndex = 98
+        Me.Opt8.Text = "Opt8"
+        '
+        'opt9
+        '
+        Me.opt9.Location = New System.Drawing.Point(402, 2098)
+        Me.opt9.Name = "opt9"
+        Me.opt9.Size = New System.Drawing.Size(120, 22)
+        Me.opt9.TabIndex = 99
+        Me.opt9.Text = "opt9"
+        '
+        'opt10
+        '
+        Me.opt10.Location = New System.Drawing.Point(532, 2098)
+        Me.opt10.Name = "opt10"
+        Me.opt10.Size = New System.Drawing.Size(120, 22)
+        Me.opt10.TabIndex = 100
+        Me.opt10.Text = "opt10"
+        '
+        'taxfromBox
+        '
+        Me.taxfromBox.Location = New System.Drawing.Point(12, 2126)
+        Me.taxfromBox.Name = "taxfromBox"
+        Me.taxfromBox.Size = New System.Drawing.Size(120, 22)
+        Me.taxfromBox.TabIndex = 101
+        '
+        'TaxToBox
+        '
+        Me.TaxToBox.Location = New System.Drawing.Point(142, 2126)
+        Me.TaxToBox.Name = "TaxToBox"
+        Me.TaxToBox.Size = New System.Drawing.Size(120, 22)
+        Me.TaxToBox.TabIndex = 102
+        '
+        'catfromBox
+        '
+        Me.catfromBox.Location = New System.Drawing.Point(272, 2126)
+        Me.catfromBox.Name = "catfromBox"
+        Me.catfromBox.Size = New System.Drawing.Size(120, 22)
+        Me.catfromBox.TabIndex = 103
+        '
+        'catToBox
+        '
+        Me.catToBox.Location = New System.Drawing.Point(402, 2126)
+        Me.catToBox.Name = "catToBox"
+        Me.catToBox.Size = New System.Drawing.Size(120, 22)
+        Me.catToBox.TabIndex = 104
+        '
+        'supFrombox
+        '
+        Me.supFrombox.Location = New System.Drawing.Point(532, 2126)
+        Me.supFrombox.Name = "supFrombox"
+        Me.supFrombox.Size = New System.Drawing.Size(120, 22)
+        Me.supFrombox.TabIndex = 105
+        '
+        'supToBox
+        '
+        Me.supToBox.Location = New System.Drawing.Point(12, 2154)
+        Me.supToBox.Name = "supToBox"
+        Me.supToBox.Size = New System.Drawing.Size(120, 22)
+        Me.supToBox.TabIndex = 106
+        '
+        'rollbackBox
+        '
+        Me.rollbackBox.Location = New System.Drawing.Point(142, 2154)
+        Me.rollbackBox.Name = "rollbackBox"
+        Me.rollbackBox.Size = New System.Drawing.Size(120, 22)
+        Me.rollbackBox.TabIndex = 107
+        '
+        'saletaxck
+        '
+        Me.saletaxck.Location = New System.Drawing.Point(272, 2154)
+        Me.saletaxck.Name = "saletaxck"
+        Me.saletaxck.Size = New System.Drawing.Size(120, 22)
+        Me.saletaxck.TabIndex = 108
+        Me.saletaxck.Text = "saletaxck"
+        '
+        'gstck
+        '
+        Me.gstck.Location = New System.Drawing.Point(402, 2154)
+        Me.gstck.Name = "gstck"
+        Me.gstck.Size = New System.Drawing.Size(120, 22)
+        Me.gstck.TabIndex = 109
+        Me.gstck.Text = "gstck"
+        '
+        'Label40
+        '
+        Me.Label40.Location = New System.Drawing.Point(12, 12)
+        Me.Label40.Name = "Label40"
+        Me.Label40.Size = New System.Drawing.Size(120, 22)
+        Me.Label40.TabIndex = 110
+        Me.Label40.Text = "Label40"
+        '
+        'Label41
+        '
+        Me.Label41.Location = New System.Drawing.Point(12, 40)
+        Me.Label41.Name = "Label41"
+        Me.Label41.Size = New System.Drawing.Size(120, 22)
+        Me.Label41.TabIndex = 111
+        Me.Label41.Text = "Label41"
+        '
+        'filebox
+        '
+        Me.filebox.Location = New System.Drawing.Point(142, 40)
+        Me.filebox.Name = "filebox"
+        Me.filebox.Size = New System.Drawing.Size(500, 22)
+        Me.filebox.TabIndex = 112
+        '
+        'headck
+        '
+        Me.headck.Location = New System.Drawing.Point(12, 68)
+        Me.headck.Name = "headck"
+        Me.headck.Size = New System.Drawing.Size(120, 22)
+        Me.headck.TabIndex = 113
+        Me.headck.Text = "headck"
+        '
+        'exportPanel
+        '
+        Me.exportPanel.Location = New System.Drawing.Point(12, 2210)
+        Me.exportPanel.Name = "exportPanel"
+        Me.exportPanel.Size = New System.Drawing.Size(770, 160)
+        Me.exportPanel.TabIndex = 114
+        Me.exportPanel.Visible = False
+        '
         'priceform
         '
-        Me.ClientSize = New System.Drawing.Size(792, 2048)
+        Me.ClientSize = New System.Drawing.Size(792, 2382)
         Me.Controls.Add(Me.rollBkBut)
         Me.Controls.Add(Me.rollBkBox)
         Me.Controls.Add(Me.Label60)
@@ -906,6 +1187,35 @@ Partial Class priceform
         Me.Controls.Add(Me.buttonPanel)
         Me.Controls.Add(Me.acopypanel)
         Me.Controls.Add(Me.newfilepanel)
+        Me.Controls.Add(Me.countbox)
+        Me.Controls.Add(Me.biznamelabel)
+        Me.Controls.Add(Me.filenoteLabel)
+        Me.Controls.Add(Me.NewfileBox)
+        Me.Controls.Add(Me.newexitbut)
+        Me.Controls.Add(Me.opt1)
+        Me.Controls.Add(Me.opt2)
+        Me.Controls.Add(Me.opt3)
+        Me.Controls.Add(Me.Opt4)
+        Me.Controls.Add(Me.Opt5)
+        Me.Controls.Add(Me.Opt6)
+        Me.Controls.Add(Me.Opt7)
+        Me.Controls.Add(Me.Opt8)
+        Me.Controls.Add(Me.opt9)
+        Me.Controls.Add(Me.opt10)
+        Me.Controls.Add(Me.taxfromBox)
+        Me.Controls.Add(Me.TaxToBox)
+        Me.Controls.Add(Me.catfromBox)
+        Me.Controls.Add(Me.catToBox)
+        Me.Controls.Add(Me.supFrombox)
+        Me.Controls.Add(Me.supToBox)
+        Me.Controls.Add(Me.rollbackBox)
+        Me.Controls.Add(Me.saletaxck)
+        Me.Controls.Add(Me.gstck)
+        Me.exportPanel.Controls.Add(Me.Label40)
+        Me.exportPanel.Controls.Add(Me.Label41)
+        Me.exportPanel.Controls.Add(Me.filebox)
+        Me.exportPanel.Controls.Add(Me.headck)
+        Me.Controls.Add(Me.exportPanel)
         Me.Name = "priceform"
         Me.Text = "priceform"
         Me.ResumeLayout(False)
