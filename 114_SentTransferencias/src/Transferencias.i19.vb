@@ -9,11 +9,6 @@ Partial Public Class Transferencias
         Return Eliminar(codtransferencias, detalles, sucursalorigen, sucursaldestino, codusuario, codempresa, cotizacion1, cotizacion2, tipocomprobante, codmoneda, fecha, numero, importe)
     End Function
 
-    ''' <summary>The transfer's lines as DsRecorrerDetalle reads them; the receiving branch does not change them.</summary>
-    Public Function DsRecorrerDetalle(ByVal codigo As Int64, ByVal codSucursal As Object) As DataTable
-        Return DsRecorrerDetalle(codigo)
-    End Function
-
     ''' <summary>
     ''' Apertura de Inventario: a transfer not yet received by the branch is received by the system
     ''' (ACEPTADO 1, confirmed now): the goods enter the branch's stock. Returns the transfer's

@@ -123,18 +123,5 @@ Partial Public Class Informes
         Return Comprobante(esquema, cabecera, detalle, codEmpresa, desEmpresa, "", codRemision, 0, textos)
     End Function
 
-    ''' <summary>
-    ''' The products put on StockEnFalta's list (FALTA_PROD, FALTA = 1), with their stock in the branch
-    ''' and their minimum, for Reportes.StockEnFalta; desde and hasta bound their barcodes (empty for all).
-    ''' </summary>
-    Public Function InfStockEnFalta(ByVal codSucursal As Long, ByVal desde As String, ByVal hasta As String) As DataSet
-        Return LlenarInforme("StockEnFalta", "SELECT RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, ISNULL(PS.CANTIDAD, 0) AS CANTIDAD, " &
-            "ISNULL(P.STOCKMINIMO, 0) AS STOCKMINIMO, CONVERT(VARCHAR(10), MAX(F.FECHAFALTA), 103) AS FECHAFALTA FROM FALTA_PROD F " &
-            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = F.CODPRODUCTO LEFT JOIN PRODUCTOSUCURSAL PS ON PS.CODPRODUCTO = P.CODPRODUCTO AND PS.CODSUCURSAL = @SUCURSAL " &
-            "WHERE F.FALTA = 1 AND P.CODEMPRESA = @EMPRESA AND (@DESDE = '' OR P.CODIGOBARRA >= @DESDE) AND (@HASTA = '' OR P.CODIGOBARRA <= @HASTA) " &
-            "GROUP BY P.CODIGOBARRA, P.DESPRODUCTO, PS.CANTIDAD, P.STOCKMINIMO ORDER BY CODIGO",
-            "@SUCURSAL", codSucursal, "@DESDE", If(desde, "").Trim, "@HASTA", If(hasta, "").Trim)
-    End Function
-
 End Class
 End Namespace
