@@ -16,7 +16,7 @@ Partial Class AnularRemision
     End Sub
 
     Private Async Function InutilizarNumero() As Threading.Tasks.Task(Of Boolean)
-        If funcion.Descripcion_Tabla("ISNULL(UPPER(ESTADOSET), '')", "REMISIONDE", "CODREMISION = " & Val(TextBox4.Tag) & " ---", 1, 1) <> "RECHAZADO" Then
+        If funcion.Descripcion_Tabla_sin_Empresa("ISNULL(UPPER(ESTADOSET), '')", "REMISIONDE", "CODREMISION", Val(TextBox4.Tag)) <> "RECHAZADO" Then
             MsgBox("Comprobante no posee estado Rechazado por lo que no se puede inutilizar esta numeración", MsgBoxStyle.Information, "Inutilización")
             Return False
         End If
