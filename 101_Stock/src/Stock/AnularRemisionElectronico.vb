@@ -16,7 +16,7 @@ Partial Public Class AnularRemisionElectronico
     Inherits System.Windows.Forms.Form
     Dim sentFuncion As New Funcion.Funcion
     Dim sentVentas As New SentVentas.Ventas
-    Dim sentEntregaMercaderia As New sentEntregaMercaderia.EntregaMercaderia
+    Dim sentEntregaMercaderia As New SentEntregaMercaderiaManualDE.EntregaMercaderiaManualDE
     Dim ultimoinventario As String, codSucursal As Long
     Dim dtDetalle As DataTable, dettransferencia As New DataTable("transferenciaDetalle")
     Dim color1, color2 As String
@@ -203,7 +203,7 @@ Partial Public Class AnularRemisionElectronico
 
     Public Sub CargarDetalle()
         ' CARGAMOS EL DETALLE DE LA REMISIÓN
-        dtDetalle = sentVentas.DsRecorrerDetalleRemision(CLng(Val(TextBox4.Tag)), CLng(Val(TextBox5.Tag)), CLng(Val(TextBox3.Tag)), Label6.Text)
+        dtDetalle = sentEntregaMercaderia.DsRecorrerDetalleRemision(CLng(Val(TextBox4.Tag)), CLng(Val(TextBox5.Tag)), CLng(Val(TextBox3.Tag)), Label6.Text)
     End Sub
 #End Region
 #Region "Validar al salir de los Campos"

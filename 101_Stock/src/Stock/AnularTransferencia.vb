@@ -11,7 +11,7 @@ Partial Public Class AnularTransferencia
 
     Dim sentFuncion As New Funcion.Funcion
     Dim sentVentas As New SentVentas.Ventas
-    Dim sentTransferencia As New SentTransferencias.Transferencias
+    Dim sentTransferencia As New SentTransferencias.TransferenciasProduccion
     Dim zalroRex As New ZalroRex.Cobranzas
 
     Dim sqlc As SqlClient.SqlConnection

@@ -10,9 +10,21 @@ Imports Emailer
 Namespace Stock
 Partial Public Class AnularRemision
     Inherits System.Windows.Forms.Form
+
+    Private ReadOnly inutilizar As Boolean
+
+    ''' <summary>
+    ''' Anular Remisión (False) or Inutilizar Remisión (True), as the menu opens it: inutilizar voids
+    ''' the number of a rejected electronic remission with the tax authority instead of cancelling it.
+    ''' </summary>
+    Public Sub New(ByVal inutilizar As Boolean)
+        InitializeComponent()
+        Me.inutilizar = inutilizar
+        If inutilizar Then Text = "Inutilizar Remisión"
+    End Sub
     Private sentFuncion As New Funcion.Funcion
     Private sentVentas As New SentVentas.Ventas
-    Private sentEntregaMercaderia As New sentEntregaMercaderia.EntregaMercaderia
+    Private sentEntregaMercaderia As New SentEntregaMercaderiaManualDE.EntregaMercaderiaManualDE
     Private ultimoinventario As String
     Private codSucursal As Long
     Private dtDetalle As DataTable
@@ -442,7 +454,7 @@ Partial Public Class AnularRemision
                     If electronico <> 0 Then 'true
                         cdc = funcion.Descripcion_Tabla("CDC", "REMISIONDE", ("CODREMISION =" & TextBox4.Tag & " -----"), 1, 1, True)
 
-                        If Await FacturacionElectronica.Cancelacion.AnularComprobante(cdc, Label1.Text, CInt(TextBox1.Tag), TextBox4.Text.Trim.Substring(0, 3), FacturacionElectronica.NotaRemisionDE.getDatosTabla(True)) = True Then
+                        If If(inutilizar, Await InutilizarNumero(), Await FacturacionElectronica.Cancelacion.AnularComprobante(cdc, Label1.Text, CInt(TextBox1.Tag), TextBox4.Text.Trim.Substring(0, 3), FacturacionElectronica.NotaRemisionDE.getDatosTabla(True))) = True Then
                             Dim num As String = TextBox4.Text
                             Dim codRemision As Long = TextBox4.Tag
                             Dim tarea As New System.Threading.Tasks.Task(Sub()
@@ -476,6 +488,21 @@ Partial Public Class AnularRemision
             End If
         End If
     End Sub
+
+    ''' <summary>
+    ''' Voids the remission's number with the tax authority, which takes it only for a rejected
+    ''' document; True when it approved.
+    ''' </summary>
+    Private Async Function InutilizarNumero() As System.Threading.Tasks.Task(Of Boolean)
+        If funcion.Descripcion_Tabla("ISNULL(UPPER(ESTADOSET), '')", "REMISIONDE", "CODREMISION = " & Val(TextBox4.Tag) & " ---", 1, 1) <> "RECHAZADO" Then
+            MsgBox("Comprobante no posee estado Rechazado por lo que no se puede inutilizar esta numeración", MsgBoxStyle.Information, "Inutilización")
+            Return False
+        End If
+        Dim numero As String = TextBox4.Text.Trim
+        Return Await New FacturacionElectronica.InutilizacionRangoComprobanteDE().InutilizarRangoComprobante(numero.Substring(0, 3), SucCodigo,
+            CInt(Val(funcion.Descripcion_Tabla("NROTIMBRADO", "REMISION", "CODREMISION", Val(TextBox4.Tag), EmpCodigo))), numero.Substring(3, 3), numero.Substring(6), numero.Substring(6),
+            "", Label1.Text, FacturacionElectronica.NotaRemisionDE.getDatosTabla(True).codComprobanteSet, CInt(TextBox3.Tag), EmpCodigo, UsuCodigo)
+    End Function
 
 End Class
 End Namespace

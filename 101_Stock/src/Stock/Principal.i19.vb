@@ -15,5 +15,12 @@ Partial Module Principal
     Public NumControlador As String = ""
     Public DesControlador As String = ""
 
+    ''' <summary>
+    ''' The electronic documents' service (VENTASCONFIG.FAC_URL) and its query service (FAC_URL3), as
+    ''' the screens that send or void documents read them before each call.
+    ''' </summary>
+    Public FAC_URL As String = ""
+    Public URL As String = ""
+
 End Module
 End Namespace
