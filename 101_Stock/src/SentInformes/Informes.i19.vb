@@ -330,5 +330,10 @@ Partial Public Class Informes
         reporte.PrintToPrinter(1, False, 0, 0)
     End Sub
 
+    ''' <summary>The printed adjustment of the session's company (ImpAjuste), as the screens that print by its code call it.</summary>
+    Public Function ImpAjuste(ByVal codAjuste As Long, ByVal decimales As Integer) As DataSet
+        Return ImpAjuste(Esquema(), empCodigo, Empresa(empCodigo), 0, "", codAjuste)
+    End Function
+
 End Class
 End Namespace

@@ -123,5 +123,10 @@ Partial Public Class AjusteConsignacion
 
 #End Region
 
+    ''' <summary>EstadoDetalle's states: Limpiar (0), a new line in the entry fields; 2 is a loaded line being edited.</summary>
+    Private Enum Estado
+        Limpiar = 0
+    End Enum
+
 End Class
 End Namespace
