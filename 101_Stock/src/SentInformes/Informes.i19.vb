@@ -335,5 +335,25 @@ Partial Public Class Informes
         Return ImpAjuste(Esquema(), empCodigo, Empresa(empCodigo), 0, "", codAjuste)
     End Function
 
+    ''' <summary>
+    ''' Actualización de Precios de Productos: the price updates of the dates (ACTUALIZACIONPRECIO),
+    ''' a row a product of the ranges (condiciones on S, P, L, R, C) with its price before and after.
+    ''' </summary>
+    Public Function InfActualizaPrecioProducto(ByVal codMoneda As Object, ByVal desMoneda As String, ByVal cotizacion As String, ByVal decimales As Integer,
+                                               ByVal sucursalDesde As String, ByVal desSucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalHasta As String,
+                                               ByVal productoDesde As String, ByVal desProductoDesde As String, ByVal productoHasta As String, ByVal desProductoHasta As String,
+                                               ByVal lineaDesde As String, ByVal desLineaDesde As String, ByVal lineaHasta As String, ByVal desLineaHasta As String,
+                                               ByVal rubroDesde As String, ByVal desRubroDesde As String, ByVal rubroHasta As String, ByVal desRubroHasta As String,
+                                               ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String, ByVal tipo As Byte) As DataSet
+        Return LlenarInforme("ActualizaPrecioProducto", "SELECT A.CODACTUALIZACION, CONVERT(VARCHAR(10), A.FECHA, 103) AS FECHA, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
+            "RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, ROUND(D.PRECIOANTERIOR, @DECIMALES) AS PRECIOANTERIOR, ROUND(D.PRECIONUEVO, @DECIMALES) AS PRECIONUEVO, " &
+            "A.PORCENTAJE, CASE A.TIPO WHEN 1 THEN 'DISMINUCION' ELSE 'AUMENTO' END AS TIPO FROM ACTUALIZACIONPRECIO A INNER JOIN ACTUALIZACIONPRECIODETALLE D ON D.CODACTUALIZACION = A.CODACTUALIZACION " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = A.CODSUCURSAL LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA " &
+            "LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO LEFT JOIN CATEGORIAPRODUCTO C ON C.CODCATEGORIA = P.CODCATEGORIA WHERE A.CODEMPRESA = @EMPRESA " &
+            If(fechaDesde = "", "", "AND A.FECHA >= CAST(@DESDE AS DATETIME) ") & If(fechaHasta = "", "", "AND A.FECHA < DATEADD(DAY, 1, CAST(@HASTA AS DATETIME)) ") & condiciones &
+            " ORDER BY A.CODACTUALIZACION, P.CODIGOBARRA", "@DECIMALES", decimales, "@DESDE", fechaDesde, "@HASTA", fechaHasta, "MONEDA", desMoneda,
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
 End Class
 End Namespace

@@ -22,5 +22,15 @@ Partial Module Principal
     Public FAC_URL As String = ""
     Public URL As String = ""
 
+    ''' <summary>
+    ''' The second company's database (BD2.ABD2, Total2.xml), which the screens of both companies
+    ''' (the prices' update, the sales copied) write to as well.
+    ''' </summary>
+    Public ReadOnly Property CONEXION_2 As String
+        Get
+            Return New BD2.ABD2().Conect
+        End Get
+    End Property
+
 End Module
 End Namespace
