@@ -29,9 +29,7 @@ Public Class StockEnFaltaTests
     Public Sub ElProductoAgregadoQuedaEnFalta()
         Using New Cultura("es-PY")
             Sesion.Abrir()
-            ' As the menu item's handler (MDIStock2.13, PruebaToolStripMenuItem) opens it.
-            Dim pantalla As New StockEnFalta
-            Principal.MDI.AbreForm(pantalla)
+            Dim pantalla = CType(Sesion.Pulsar("PruebaToolStripMenuItem"), StockEnFalta)
             pantalla.TextBox1.Text = "19001"
             Sesion.Cerrar(Sub() pantalla.Agregar.PerformClick())
             Dim grilla = CType(CType(pantalla.Controls.Find("DGproducto", True).Single, DataGridView).DataSource, DataTable)
