@@ -23,4 +23,34 @@ Partial Public Class Funcion
         Return CLng(filas.Rows(0)(0))
     End Function
 
+    ''' <summary>
+    ''' Conversión a Factura Electrónica: the company's remissions (vouchers RCON and RCRE) of condicion
+    ''' (on V, the customer CL and the seller VEN), to mark for converting (Convertir 0), with their
+    ''' number, date, customer and amount (Monto).
+    ''' </summary>
+    Public Function CargarRemisiones(ByVal tabla As DataTable, ByVal condicion As String) As DataTable
+        Return Tabla_Parametros("SELECT 0 AS Convertir, V.CODVENTA AS CodVenta, RTRIM(V.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHA, " &
+                                "RTRIM(T.NUMTIPOCOMPRO) AS COMPROBANTE, ISNULL(RTRIM(CL.NUMCLIENTE), '') AS NUMCLIENTE, RTRIM(ISNULL(CL.APELLIDO, '')) + ', ' + RTRIM(ISNULL(CL.NOMBRE, '')) AS CLIENTE, " &
+                                "ISNULL(V.TOTALVENTA, 0) AS Monto FROM VENTAS V INNER JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = V.CODCOMPROBANTE " &
+                                "LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE LEFT JOIN VENDEDOR VEN ON VEN.CODVENDEDOR = V.CODVENDEDOR " &
+                                "WHERE T.NUMTIPOCOMPRO IN ('RCON', 'RCRE') AND ISNULL(V.ESTADO, 0) <> 5 " & condicion & " ORDER BY V.FECHAVENTA, V.NUMVENTA")
+    End Function
+
+    ''' <summary>What converting the remissions of ventas (CodVenta) reads of each: its voucher (NUMTIPOCOMPRO), branch and customer.</summary>
+    Public Function CamposRemision(ByVal ventas As DataTable, ByVal codigo_empresa As Long) As DataTable
+        Dim codigos As New List(Of String)
+        For Each fila As DataRow In ventas.Rows
+            codigos.Add(CStr(CLng(fila("CodVenta"))))
+        Next
+        If codigos.Count = 0 Then codigos.Add("0")
+        Return Tabla_Parametros("SELECT RTRIM(T.NUMTIPOCOMPRO) AS NUMTIPOCOMPRO, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, V.CODSUCURSAL, V.CODVENTA, V.CODCLIENTE " &
+                                "FROM VENTAS V INNER JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = V.CODCOMPROBANTE INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+                                "WHERE V.CODEMPRESA = @EMPRESA AND V.CODVENTA IN (" & String.Join(", ", codigos) & ") ORDER BY V.CODVENTA", "@EMPRESA", codigo_empresa)
+    End Function
+
+    ''' <summary>The sale's number and voucher as they stand, to check a conversion (NUMVENTA, CODCOMPROBANTE).</summary>
+    Public Function DatosVerificacion(ByVal codigo_venta As Object) As DataTable
+        Return Tabla_Parametros("SELECT RTRIM(NUMVENTA) AS NUMVENTA, CODCOMPROBANTE FROM VENTAS WHERE CODVENTA = @VENTA", "@VENTA", Val(codigo_venta))
+    End Function
+
 End Class
