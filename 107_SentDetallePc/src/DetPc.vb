@@ -225,9 +225,9 @@ Public Class DetPc
     ''' either one. The caller owns closing the reader. If no station row matches, the reader has no
     ''' rows; a NULL ULTIMO reads as 0.
     ''' </summary>
-    Function Ultimo(ByVal Codigo_comprobante As Long, ByVal Codigo_Ip As String, ByVal Codigo_empresa As Long, ByVal Codigo_Sucursal As Long) As SqlClient.SqlDataReader
+    Function Ultimo(ByVal Codigo_comprobante As Long, ByVal Codigo_Ip As String, ByVal Codigo_empresa As Long, ByVal Codigo_Sucursal As Long, Optional ByVal servidor As ABD = Nothing) As SqlClient.SqlDataReader
         Dim x As SqlClient.SqlDataReader
-        ser = New ABD
+        ser = If(servidor, New ABD)
         cnn = Me.ser.Abrir()
         Me.sql = ""
         Me.sql = "SELECT isnull(D.ULTIMO,0) AS ULTIMO, isnull(D.RANGO1,0) AS RANGO1, isnull(D.RANGO2,0) AS RANGO2, " &

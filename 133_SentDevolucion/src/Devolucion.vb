@@ -740,16 +740,7 @@ Public Class Devolucion
         dtDetalle.Rows.Clear()
 
         sql = ""
-        sql = "SELECT D.CODDEVOLUCION, D.CODPRODUCTO, D.CANTIDADDEVUELTA, ISNULL(D.COSTOPROMEDIO,0) AS COSTOPROMEDIO, " &
-              "D.PRECIOBRUTO, D.PRECIONETO, D.IVA, D.[DESC], D.COSTOULTIMO, " &
-              "RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, ISNULL(RTRIM(P.DESPRODUCTO),'') AS DESPRODUCTO, P.CODMONEDA, " &
-              "P.CODIVA, P.CODLINEA AS CODLINEA, I.COHEFICIENTE AS COHEFICIENTE, " &
-              "ISNULL(CL.CLIENTEEXENTO,0) AS CLIENTEEXENTO " &
-              "FROM DEVOLUCIONDETALLE D INNER JOIN PRODUCTOS P ON D.CODPRODUCTO = P.CODPRODUCTO " &
-              "INNER JOIN IVA I ON P.CODIVA = I.CODIVA " &
-              "INNER JOIN DEVOLUCION DD on DD.CODDEVOLUCION = D.CODDEVOLUCION " &
-              "INNER JOIN CLIENTES CL on DD.CODCLIENTE = CL.CODCLIENTE " &
-              "WHERE D.CODDEVOLUCION = " & codigo_Devolucion & " ORDER BY D.LINEANUMERO "
+        sql = SqlDetalle(codigo_Devolucion)
 
         Try
 
@@ -771,6 +762,20 @@ Public Class Devolucion
 
         Return dtDetalle
 
+    End Function
+
+    ''' <summary>The lines of a return with their products, for DsRecorrerDetalle and drDetalle.</summary>
+    Private Shared Function SqlDetalle(ByVal codigo_Devolucion As Long) As String
+        Return "SELECT D.CODDEVOLUCION, D.CODPRODUCTO, D.CANTIDADDEVUELTA, ISNULL(D.COSTOPROMEDIO,0) AS COSTOPROMEDIO, " &
+              "D.PRECIOBRUTO, D.PRECIONETO, D.IVA, D.[DESC], D.COSTOULTIMO, " &
+              "RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, ISNULL(RTRIM(P.DESPRODUCTO),'') AS DESPRODUCTO, P.CODMONEDA, " &
+              "P.CODIVA, P.CODLINEA AS CODLINEA, I.COHEFICIENTE AS COHEFICIENTE, " &
+              "ISNULL(CL.CLIENTEEXENTO,0) AS CLIENTEEXENTO " &
+              "FROM DEVOLUCIONDETALLE D INNER JOIN PRODUCTOS P ON D.CODPRODUCTO = P.CODPRODUCTO " &
+              "INNER JOIN IVA I ON P.CODIVA = I.CODIVA " &
+              "INNER JOIN DEVOLUCION DD on DD.CODDEVOLUCION = D.CODDEVOLUCION " &
+              "INNER JOIN CLIENTES CL on DD.CODCLIENTE = CL.CODCLIENTE " &
+              "WHERE D.CODDEVOLUCION = " & codigo_Devolucion & " ORDER BY D.LINEANUMERO "
     End Function
 
     '---------------------------------- FUNCION PARA DEVOLVER TABLA DE PRODUCTO POR CODIGO ------------------------------------------

@@ -55,5 +55,52 @@ Partial Public Class Informes
                       "DESDE1", (desde1 & " " & desDesde1).Trim, "HASTA1", (hasta1 & " " & desHasta1).Trim, "DESDE2", (desde2 & " " & desDesde2).Trim, "HASTA2", (hasta2 & " " & desHasta2).Trim,
                       "DESDE3", (desde3 & " " & desDesde3).Trim, "HASTA3", (hasta3 & " " & desHasta3).Trim, "DESDE4", (desde4 & " " & desDesde4).Trim, "HASTA4", (hasta4 & " " & desHasta4).Trim))
     End Function
+
+    ''' <summary>The return's credit note as the older return screens ask for it (with the branch they print): ImpNotaDeCreditoDE's.</summary>
+    Public Function ImpDevolucion(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal desSucursal As String,
+                                  ByVal codDevolucion As Object, ByVal canDecimales As Integer) As DataSet
+        Return ImpNotaDeCreditoDE(codEmpresa, CLng(Val(codDevolucion)), canDecimales, esquema)
+    End Function
+
+    Public Function ImpNotaDeCreditoDE(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal esquema2 As String, ByVal codSucursal As Long,
+                                       ByVal desSucursal As String, ByVal codDevolucion As Long, ByVal canDecimales As Integer, ByVal ParamArray referencias() As String) As DataSet
+        Return ImpNotaDeCreditoDE(codEmpresa, codDevolucion, canDecimales, esquema)
+    End Function
+
+    ''' <summary>
+    ''' The credit note of DevolucionNeta, pre-printed (ImpDevolucionNvoFormato) or printed by the
+    ''' program with its timbrado (ImpDevolucionNvoFormatoAUT): ImpDevolucionNvoFormatoAUT_2022's layout.
+    ''' </summary>
+    Public Function ImpDevolucionNvoFormato(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal desSucursal As String,
+                                            ByVal codDevolucion As Long, ByVal canDecimales As Integer, ByVal imprimeDescuento As String, ByVal referencia1 As String,
+                                            ByVal referencia2 As String) As DataSet
+        Return ImpDevolucionNvoFormatoAUT_2022(esquema, codEmpresa, desEmpresa, codSucursal, desSucursal, codDevolucion, canDecimales, imprimeDescuento, referencia1, referencia2,
+                                               "", "", "", "", "", "")
+    End Function
+
+    Public Function ImpDevolucionNvoFormatoAUT(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal desSucursal As String,
+                                               ByVal codDevolucion As Long, ByVal canDecimales As Integer, ByVal imprimeDescuento As String, ByVal referencia1 As String,
+                                               ByVal referencia2 As String, ByVal timbrado As String, ByVal habilitacion As String, ByVal inicioVigencia As String,
+                                               ByVal finVigencia As String, ByVal copia As String, ByVal vendedor As String) As DataSet
+        Return ImpDevolucionNvoFormatoAUT_2022(esquema, codEmpresa, desEmpresa, codSucursal, desSucursal, codDevolucion, canDecimales, imprimeDescuento, referencia1, referencia2,
+                                               timbrado, habilitacion, inicioVigencia, finVigencia, copia, vendedor)
+    End Function
+
+    ''' <summary>
+    ''' The record of a return's products still to be delivered: Cabecera holds company, branch, the
+    ''' voucher type and number that the screen hands in, the return's date and customer and the
+    ''' quantity pending (Campo1-7); Detalle the return's lines: barcode, description, quantity.
+    ''' </summary>
+    Public Function ConstanciaProductoPendiente(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal canDecimales As Integer,
+                                                ByVal desSucursal As String, ByVal codDevolucion As Long, ByVal tipoComprobante As String, ByVal numero As String,
+                                                ByVal cantidadPendiente As Object) As DataSet
+        Dim cabecera As String = "SELECT @EMPRESADES AS Campo1, @SUCURSALDES AS Campo2, @COMPROBANTE AS Campo3, @NUMERO AS Campo4, " &
+              "CONVERT(VARCHAR(10), D.FECHADEVOLUCION, 103) AS Campo5, RTRIM(ISNULL(C.APELLIDO, '')) + ' ' + RTRIM(ISNULL(C.NOMBRE, '')) AS Campo6, @PENDIENTE AS Campo7 " &
+              "FROM DEVOLUCION D LEFT JOIN CLIENTES C ON C.CODCLIENTE = D.CODCLIENTE WHERE D.CODDEVOLUCION = @CODIGO AND D.CODEMPRESA = @EMPRESA"
+        Dim detalle As String = "SELECT RTRIM(ISNULL(P.CODIGOBARRA, '')) AS Campo1, RTRIM(ISNULL(P.DESPRODUCTO, '')) AS Campo2, D.CANTIDADDEVUELTA AS Numero1 " &
+              "FROM DEVOLUCIONDETALLE D LEFT JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE D.CODDEVOLUCION = @CODIGO ORDER BY D.LINEANUMERO"
+        Return Comprobante(esquema, cabecera, detalle, codEmpresa, desEmpresa, desSucursal, codDevolucion, canDecimales,
+                           "@COMPROBANTE", tipoComprobante, "@NUMERO", numero, "@PENDIENTE", Convert.ToString(cantidadPendiente))
+    End Function
 End Class
 End Namespace

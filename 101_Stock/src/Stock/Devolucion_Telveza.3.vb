@@ -437,7 +437,7 @@ Partial Public Class Devolucion_Telveza
             TextBox12.DataBindings.Add(New System.Windows.Forms.Binding("Text", ds, "Table.CODIVA"))
             ' This reads TextBox12.Text straight after binding it, so the VAT lookup gets the code
             ' the binding just pushed. An empty text gives Val = 0, so code 0 is looked up.
-            dsIva = sentIva.DsRecorrerDescripcion(CLng(Val(TextBox12.Text)), Principal.EmpCodigo)
+            dsIva = sentIva.DsRecorrerDescripcion2(CLng(Val(TextBox12.Text)), Principal.EmpCodigo)
             TxtMoneda22.DataBindings.Add(New System.Windows.Forms.Binding("Text", dsIva, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New System.Windows.Forms.Binding("Text", dsIva, "Table.COHEFICIENTE"))
             ' The percentage and coefficient keep their loaded text, but they stop following later

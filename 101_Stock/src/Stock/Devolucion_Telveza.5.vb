@@ -308,7 +308,7 @@ Partial Public Class Devolucion_Telveza
     Public Sub VerificarDatos()
         If CargarDatos = True Then
             dsRecorrer.Clear()
-            dsRecorrer = sentDevolucion.DsRecorrerCodigo(Principal.EmpCodigo)
+            dsRecorrer = sentDevolucion.Conjunto(sentDevolucion.DsRecorrerCodigo(Principal.EmpCodigo))
             dgDetalle.DataSource = dsRecorrer
             AsignarDataBinds(dsRecorrer)
             CargarDatos = False

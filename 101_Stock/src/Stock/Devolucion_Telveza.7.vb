@@ -157,8 +157,8 @@ Partial Public Class Devolucion_Telveza
         If TextBox9.Text.Length Then
             ' Dashes become slashes and spaces are trimmed, and the barcode is looked up in that
             ' form.
-            TextBox9.Text = Cadenas.Reemplazar(TextBox9.Text.ToString, "-", "/")
-            TextBox9.Text = Cadenas.AllTrim(TextBox9.Text.ToString)
+            TextBox9.Text = Funcion.Cadenas.Reemplazar(TextBox9.Text.ToString, "-", "/")
+            TextBox9.Text = Funcion.Cadenas.AllTrim(TextBox9.Text.ToString)
             estado = sentFuncion.Validar_Tabla("PRODUCTOACTIVO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo, "")
 
             ' Validar_Tabla returns 0 for an inactive product and, further down, 0 for an unknown
