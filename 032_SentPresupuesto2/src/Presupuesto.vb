@@ -29,9 +29,9 @@ Public Class Presupuesto
     Dim dtNotaCredito As New DataTable("NOTACREDITO")
     Dim dt As New DataTable
     Private costo_promedio As String
-    Dim dig As BD.BDDIG
-    Dim dtImagenCodigo As DataTable
-    Dim dtImagen As DataTable
+    Dim dig As New BD.BDDIG
+    Dim dtImagenCodigo As New DataTable
+    Dim dtImagen As New DataTable
     Dim cmd1 As SqlClient.SqlCommand
     Dim sqlc1 As SqlClient.SqlConnection
     Dim imagen As New BD.BDIMAGEN

@@ -102,5 +102,26 @@ Partial Public Class Informes
         Return Comprobante(esquema, cabecera, detalle, codEmpresa, desEmpresa, desSucursal, codDevolucion, canDecimales,
                            "@COMPROBANTE", tipoComprobante, "@NUMERO", numero, "@PENDIENTE", Convert.ToString(cantidadPendiente))
     End Function
+
+    ''' <summary>
+    ''' The purchases' journal entry (Reportes.infSubDiarioCompra) that DigCompra_Nuevo_Completo
+    ''' works out: its script (asiento) fills the entries (@CONCOMPRAS) and their lines
+    ''' (@CONCOMPRASDETALLE, TIPOMOVIMIENTO 1 the credit side), which are read with their accounts,
+    ''' rounded to canDecimales. The other arguments are the range and options of the journal's screen.
+    ''' </summary>
+    Public Function InfSubDiarioCompraMIMC(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal desSucursal As String,
+                                           ByVal tipo As Integer, ByVal opcion1 As Integer, ByVal opcion2 As Integer, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                           ByVal procesoDesde As String, ByVal procesoHasta As String, ByVal codProveedor As Long, ByVal opcion3 As Integer, ByVal opcion4 As Integer,
+                                           ByVal opcion5 As Integer, ByVal resumido As Boolean, ByVal opcion6 As Integer, ByVal opcion7 As Integer, ByVal opcion8 As Integer,
+                                           ByVal opcion9 As Integer, ByVal tamano As String, ByVal opcion10 As Integer, ByVal opcion11 As Integer, ByVal opcion12 As Integer,
+                                           ByVal opcion13 As Integer, ByVal canDecimales As Integer, ByVal asiento As String) As DataSet
+        Return LlenarInforme("SubDiarioCompra", asiento & " SELECT RTRIM(C.NUMCOMPRA) AS NUMCOMPRA, CONVERT(VARCHAR(10), C.FECCOMPROBANTE, 103) AS FECHA, " &
+            "RTRIM(ISNULL(PL.NUMPLANCUENTA, '')) AS NUMPLANCUENTA, RTRIM(ISNULL(PL.DESPLANCUENTA, '')) AS DESPLANCUENTA, RTRIM(ISNULL(D.COMENTARIO, '')) AS COMENTARIO, " &
+            "CASE WHEN D.TIPOMOVIMIENTO = 1 THEN 0 ELSE ROUND(D.IMPORTEEXENTO + D.IMPORTENETOGRAVADO, @DECIMALES) END AS DEBE, " &
+            "CASE WHEN D.TIPOMOVIMIENTO = 1 THEN ROUND(D.IMPORTEEXENTO + D.IMPORTENETOGRAVADO, @DECIMALES) ELSE 0 END AS HABER " &
+            "FROM @CONCOMPRAS C INNER JOIN @CONCOMPRASDETALLE D ON D.CODCONCOMPRA = C.CODCONCOMPRA LEFT JOIN PLANCUENTAS PL ON PL.CODPLANCUENTA = D.CODPLANCUENTA " &
+            "ORDER BY C.CODCONCOMPRA, D.CONLINEA",
+            "@DECIMALES", canDecimales, "SUCURSAL", desSucursal, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
 End Class
 End Namespace

@@ -19,7 +19,7 @@ Partial Public Class DigCompra_Nuevo_Completo
 
     Dim file As OpenFileDialog
     Dim imagen As String
-    Dim SentCompras As SentCompras.Compras = New SentCompras.Compras
+    Dim SentCompras As SentPresupuesto2.Presupuesto = New SentPresupuesto2.Presupuesto
     Dim sentSistema As Funcion.Sistema = New Funcion.Sistema()
     Dim dtImagen As DataTable
     Dim MemoryFile As MemoryStream

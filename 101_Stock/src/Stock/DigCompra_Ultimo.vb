@@ -7,7 +7,7 @@ Partial Public Class DigCompra_Ultimo
     Dim file As OpenFileDialog
     Dim imagen As String
 
-    Private SentCompras As New SentCompras.Compras
+    Private SentCompras As New SentPresupuesto2.Presupuesto
     Private funcion As New Funcion.Funcion
 #Region "Variables"
 
