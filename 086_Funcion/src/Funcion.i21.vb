@@ -12,4 +12,21 @@ Partial Public Class Funcion
         Return tabla
     End Function
 
+    ''' <summary>
+    ''' The last price (before discounts) at which the customer bought the product, in the currency
+    ''' of the document at its rate (cotizacion, against the main currency), rounded to decimales;
+    ''' 0 when the customer never bought it. The customer's sales carry the list (mayorista) they
+    ''' were priced at.
+    ''' </summary>
+    Public Function UltimoPrecioVenta(ByVal codProducto As Object, ByVal codCliente As Object, ByVal codMoneda As Object, ByVal codEmpresa As Long, ByVal decimales As Integer,
+                                      ByVal cotizacion As Object, ByVal mayorista As Boolean) As Decimal
+        Dim filas As DataTable = Tabla_Parametros("SELECT TOP 1 D.PRECIOVENTABRUTO * ISNULL(V.COTIZACION1, 1) FROM VENTASDETALLE D INNER JOIN VENTAS V ON V.CODVENTA = D.CODVENTA " &
+                                                  "WHERE D.CODPRODUCTO = @PRODUCTO AND V.CODCLIENTE = @CLIENTE AND V.CODEMPRESA = @EMPRESA ORDER BY V.FECHAVENTA DESC, V.CODVENTA DESC",
+                                                  "@PRODUCTO", Val(codProducto), "@CLIENTE", Val(codCliente), "@EMPRESA", codEmpresa)
+        If filas.Rows.Count = 0 OrElse IsDBNull(filas.Rows(0)(0)) Then Return 0
+        Dim tasa As Decimal = CDec(Val(cotizacion))
+        If tasa = 0 Then tasa = 1
+        Return Math.Round(CDec(filas.Rows(0)(0)) / tasa, decimales)
+    End Function
+
 End Class

@@ -158,7 +158,7 @@ Partial Public Class DevolucionNeta
             Me.Label29.Text = ""
             TextBox13.Tag = sentFuncion.Validar_Tabla("CODVENDEDOR", "VENDEDOR", "NUMVENDEDOR", TextBox13.Text, EmpCodigo, True)
             If TextBox13.Tag = 0 Then
-                Me.Mensaje("Codigo no existe...Verifique!!!")
+                Mensaje("Codigo no existe...Verifique!!!")
                 TextBox13.Focus()
             Else
                 Me.Label29.Text = sentFuncion.Descripcion_Tabla("DESVENDEDOR", "VENDEDOR", "NUMVENDEDOR", TextBox13.Text, EmpCodigo, True)
@@ -202,7 +202,7 @@ Partial Public Class DevolucionNeta
             Label30.Text = ""
             TextBox11.Tag = sentFuncion.Validar_Tabla("CODSUCURSAL", "SUCURSAL", "NUMSUCURSAL", TextBox11.Text, EmpCodigo, True)
             If TextBox11.Tag = 0 Then
-                Me.Mensaje("Codigo no existe...Verifique!!!")
+                Mensaje("Codigo no existe...Verifique!!!")
                 TextBox11.Focus()
             Else
                 Label30.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "NUMSUCURSAL", TextBox11.Text, EmpCodigo, True)

@@ -316,13 +316,8 @@ Partial Public Class DevolucionNeta
                         encontro = 1
                         canventa = CType(detVentas.Rows(I - 1).Item("cantidad"), Decimal)
                         Dim cantidadyadevuelta As Double
-                        ' If several rows come back, the last one read wins. If none do, the
-                        ' already-returned quantity stays 0.
-                        dr = sentDevolucion.cantidad_devuelta(existeVenta, TextBox9.Tag)
-                        While dr.Read
-                            cantidadyadevuelta = dr("cantidaddevuelta")
-                        End While
-                        dr.Close()
+                        ' The quantity of the product already returned from this sale (0 when none).
+                        cantidadyadevuelta = sentDevolucion.cantidad_devuelta(existeVenta, TextBox9.Tag)
 
                         ' The returnable balance is sold minus already returned. For example, 5 -
                         ' 2 = 3.

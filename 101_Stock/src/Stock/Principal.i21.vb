@@ -20,5 +20,8 @@ Partial Module Principal
         End Get
     End Property
 
+    ''' <summary>The enabling of the credit note's numbering (DETPC.HABTIMBRADO) that DevolucionNeta reads for its printing.</summary>
+    Public HabTimbrado As String
+
 End Module
 End Namespace
