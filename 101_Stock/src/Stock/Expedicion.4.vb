@@ -70,7 +70,7 @@ Partial Public Class Expedicion
             DivaPre = funcion.Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", EmpCodigo, "PRIORIDAD")
             TextBox12.DataBindings.Add(New Binding("Text", DivaPre, "Table.CODIVA"))
             ' Reads TextBox12.Text right after binding, so the IVA code must already be in it.
-            OrdenIva = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text))
+            OrdenIva = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", OrdenIva, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", OrdenIva, "Table.COHEFICIENTE"))
             ' Clearing right after binding keeps the values read from the first row without

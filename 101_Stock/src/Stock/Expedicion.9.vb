@@ -29,7 +29,7 @@ Partial Public Class Expedicion
         Dim PorIva As Decimal
 
         Dim CodDesc As Decimal = funcion.Validar_Tabla("CODDESCUENTO", "DESCUENTOCLIENTEPRODUCTO", "CODCLIENTE = " & TextBox2.Tag & " AND CODPRODUCTO ", TextBox9.Tag, EmpCodigo)
-        Dim PorcDesc3 As Decimal = funcion.DescProdCli("PORCENTAJEDESCUENTO", "DESCUENTOPRODUCTO", "CODDESCUENTO", CodDesc, EmpCodigo)
+        Dim PorcDesc3 As Decimal = funcion.TraeImporte("PORCENTAJEDESCUENTO", "DESCUENTOPRODUCTO", "CODDESCUENTO", CodDesc, EmpCodigo)
 
         PorcDesc = PorcDesc3
 

@@ -11,6 +11,13 @@ Partial Module Principal
     ''' </summary>
     Public CodApertura As Int64
 
+    ''' <summary>
+    ''' The cashier's shift (its code and description) and the number of the register's opening that
+    ''' the counter sales (Expedicion) record with each sale; none is chosen until a shift is opened.
+    ''' </summary>
+    Public CodTurno, NumApertura As Int64
+    Public DesTurno As String = ""
+
     ''' <summary>The scale's folders: the one its sales are read from and the one its price file is written to.</summary>
     Public DirOrigen, DirDestino As String
 
