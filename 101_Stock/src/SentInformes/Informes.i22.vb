@@ -262,5 +262,40 @@ Partial Public Class Informes
         Return Escalar("SELECT ISNULL(XML_FIRMADO, '') FROM VENTASDE WHERE CODVENTA = @CODIGO", codVenta)
     End Function
 
+    ''' <summary>
+    ''' The printed receipt of a factory production entry (Ingreso de Producción): Cabecera holds
+    ''' company, branch, voucher, number, date, supplier and user (Campo1-7), Detalle a row a line:
+    ''' barcode and description (Campo1-2), quantity, cost and amount (Numero1-3) to decimales.
+    ''' </summary>
+    Public Function ImpIngresoProductoFabrica(ByVal codIngreso As Long, ByVal decimales As Integer) As DataSet
+        Return IngresoProduccion("PRODUCCIONINGRESOPRODUCTOFABRICA", "PRODUCCIONINGRESOPRODUCTODETFABRICA", codIngreso, decimales)
+    End Function
+
+    ''' <summary>The receipt of a by-products entry (Ingreso de Productos Derivados), as the factory's.</summary>
+    Public Function ImpIngresoProductoDerivado(ByVal codIngreso As Long, ByVal decimales As Integer) As DataSet
+        Return IngresoProduccion("PRODUCCIONDERIVADOINGRESOPRODUCTO", "PRODUCCIONDERIVADOINGRESOPRODUCTODET", codIngreso, decimales)
+    End Function
+
+    ''' <summary>The receipt of a pre-mix entry (Ingreso de Pre-Mezcla), as the factory's.</summary>
+    Public Function ImpIngresoPreMezcla_Derivado(ByVal codIngreso As Long, ByVal decimales As Integer) As DataSet
+        Return IngresoProduccion("PRODUCCIONPREMEZCLAINGRESOPRODUCTO", "PRODUCCIONPREMEZCLAINGRESOPRODUCTODET", codIngreso, decimales)
+    End Function
+
+    ''' <summary>The receipt of a pasta entry (Ingreso de Pasta), as the factory's.</summary>
+    Public Function ImpIngresoPasta(ByVal codIngreso As Long, ByVal decimales As Integer) As DataSet
+        Return IngresoProduccion("PRODUCCIONPASTAINGRESOPRODUCTO", "PRODUCCIONPASTAINGRESOPRODUCTODET", codIngreso, decimales)
+    End Function
+
+    Private Function IngresoProduccion(ByVal tabla As String, ByVal detalle As String, ByVal codIngreso As Long, ByVal decimales As Integer) As DataSet
+        Dim cabecera As String = "SELECT @EMPRESADES AS Campo1, RTRIM(S.DESSUCURSAL) AS Campo2, RTRIM(ISNULL(T.DESCOMPROBANTE, '')) AS Campo3, RTRIM(PT.NUMCOMPROBANTE) AS Campo4, " &
+            "CONVERT(VARCHAR(10), PT.FECHACOMPROBANTE, 103) AS Campo5, RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, '')) AS Campo6, RTRIM(ISNULL(U.DESUSUARIO, '')) AS Campo7 " &
+            "FROM " & tabla & " PT INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PT.CODSUCURSAL LEFT JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = PT.CODCOMPROBANTE " &
+            "LEFT JOIN PROVEEDOR P ON P.CODPROVEEDOR = PT.CODPROVEEDOR LEFT JOIN USUARIO U ON U.CODUSUARIO = PT.CODUSUARIO WHERE PT.CODINGRESOPROTER = @CODIGO"
+        Dim lineas As String = "SELECT RTRIM(P.CODIGOBARRA) AS Campo1, RTRIM(P.DESPRODUCTO) AS Campo2, D.CANTIDAD AS Numero1, ROUND(D.COSTO, @DECIMALES) AS Numero2, " &
+            "ROUND(D.CANTIDAD * D.COSTO, @DECIMALES) AS Numero3 FROM " & detalle & " D INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "WHERE D.CODINGRESOPROTER = @CODIGO ORDER BY D.CODLINEA"
+        Return Comprobante("", cabecera, lineas, empCodigo, empDescripcion, "", codIngreso, decimales)
+    End Function
+
 End Class
 End Namespace

@@ -221,7 +221,7 @@ Partial Public Class IngresoPastaProductosTerminados
         dt = sentOrdenProduccion.DsRecorrerMateriaPrima(CODORDENPRODUCCION)
 
         'VENTAS,MATERIA PRIMA
-        If sentOrdenProduccion.Eliminar(CODORDENPRODUCCION, cod_proveedor, cod_sucursal, cod_comprobante, cod_numproveedor, fec_recop, obs, codmoneda, cot1, cot2, Nothing, dt, IpMaquina, UsuCodigo, EmpCodigo) Then
+        If sentOrdenProduccion.Eliminar(CODORDENPRODUCCION, cod_proveedor, cod_sucursal, cod_comprobante, cod_numproveedor, fec_recop, obs, cod_moneda, cot1, cot2, Nothing, dt, IpMaquina, UsuCodigo, EmpCodigo) Then
             Mensaje("La Orden de Producción se ha eliminado correctamente", WinPopup1)
         Else
             Mensaje("La Orden de Producción no se ha eliminado", WinPopup1)

@@ -37,6 +37,14 @@ Partial Public Class IngresoPreMezclaProductosTerminados
     ''' This is sent to Insertar, and it is recomputed each time the branch field is validated.
     ''' </summary>
     Dim codSucursalPertenece As Long
+    Dim dtCodigo, dtDescripcion, dtDatos As DataTable
+    Dim Color1, Color2, usuario As String
+    Dim decimales As Integer
+
+    Public Sub New()
+        InitializeComponent()
+        MakeTableProduccion()
+    End Sub
 
     ''' <summary>
     ''' Checks run in this order, and the first failure shows a message, focuses the field and
@@ -326,9 +334,9 @@ Partial Public Class IngresoPreMezclaProductosTerminados
                                  "INNER JOIN ORDENPRODUCCIONPREMEZCLADETALLE OPD ON OPD.CODORDENPRODUCCION = OP.CODORDENPRODUCCION " & _
                                  "INNER JOIN PRODUCTOS P ON OPD.CODPRODUCTO = P.CODPRODUCTO", _
                                  "RTRIM(P.CODIGOBARRA) + ' - ' + RTRIM(P.DESPRODUCTO)", "OP.CODORDENPRODUCCION", _
-                                 "RTRIM(T.NUMTIPOCOMPRO) +' - '+ CAST(OP.NUMEROOP AS VARCHAR(9))", "Buscar Orden de Producción de Pre-Mezcla para Derivados", "OP.CODPROVEEDOR = " & Val(TextBox2.Tag) & " AND OP.CODEMPRESA = ", , , _
+                                 "RTRIM(T.NUMTIPOCOMPRO) +' - '+ CAST(OP.NUMEROOP AS VARCHAR(9))", "Buscar Orden de Producción de Pre-Mezcla para Derivados", "OP.CODPROVEEDOR = " & Val(TextBox2.Tag) & " AND OP.CODEMPRESA = ", "", "", _
                                  "CONVERT(VARCHAR(10), OP.FECHAOP, 103)", "Fecha", _
-                                 "OPD.CANTIDAD", "Cantidad", "(CASE WHEN (SELECT COUNT(*) FROM PRODUCCIONPREMEZCLAINGRESOPRODUCTODET PIPD WHERE PIPD.CODORDENPRODUCCION = OP.CODORDENPRODUCCION) > 0 THEN 'SI' ELSE 'NO' END)", "Ingresado", , , , , 0, "100")
+                                 "OPD.CANTIDAD", "Cantidad", "(CASE WHEN (SELECT COUNT(*) FROM PRODUCCIONPREMEZCLAINGRESOPRODUCTODET PIPD WHERE PIPD.CODORDENPRODUCCION = OP.CODORDENPRODUCCION) > 0 THEN 'SI' ELSE 'NO' END)", "Ingresado", "", "", "", "", 0, "100")
 
                     If Not Campo_clave_tablas = 0 Then
                         ' The order fixes the voucher type. The Tag must be set first because the
@@ -346,9 +354,9 @@ Partial Public Class IngresoPreMezclaProductosTerminados
                                  "INNER JOIN ORDENPRODUCCIONPREMEZCLADETALLE OPD ON OPD.CODORDENPRODUCCION = OP.CODORDENPRODUCCION " & _
                                  "INNER JOIN PRODUCTOS P ON OPD.CODPRODUCTO = P.CODPRODUCTO", _
                                  "RTRIM(P.CODIGOBARRA) + ' - ' + RTRIM(P.DESPRODUCTO)", "OP.CODORDENPRODUCCION", _
-                                 "RTRIM(T.NUMTIPOCOMPRO) +' - '+ CAST(OP.NUMEROOP AS VARCHAR(9))", "Buscar Orden de Producción de Pre-Mezcla para Derivados", "OP.CODCOMPROBANTE = " & Val(TextBox7.Tag) & " AND OP.CODPROVEEDOR = " & Val(TextBox2.Tag) & " AND OP.CODEMPRESA = ", , , _
+                                 "RTRIM(T.NUMTIPOCOMPRO) +' - '+ CAST(OP.NUMEROOP AS VARCHAR(9))", "Buscar Orden de Producción de Pre-Mezcla para Derivados", "OP.CODCOMPROBANTE = " & Val(TextBox7.Tag) & " AND OP.CODPROVEEDOR = " & Val(TextBox2.Tag) & " AND OP.CODEMPRESA = ", "", "", _
                                  "CONVERT(VARCHAR(10), OP.FECHAOP, 103)", "Fecha", _
-                                 "OPD.CANTIDAD", "Cantidad", "(CASE WHEN (SELECT COUNT(*) FROM PRODUCCIONPREMEZCLAINGRESOPRODUCTODET PIPD WHERE PIPD.CODORDENPRODUCCION = OP.CODORDENPRODUCCION) > 0 THEN 'SI' ELSE 'NO' END)", "Ingresado", , , , , 0, "100")
+                                 "OPD.CANTIDAD", "Cantidad", "(CASE WHEN (SELECT COUNT(*) FROM PRODUCCIONPREMEZCLAINGRESOPRODUCTODET PIPD WHERE PIPD.CODORDENPRODUCCION = OP.CODORDENPRODUCCION) > 0 THEN 'SI' ELSE 'NO' END)", "Ingresado", "", "", "", "", 0, "100")
 
                     If Not Campo_clave_tablas = 0 Then
                         TextBox11.Tag = Campo_clave_tablas

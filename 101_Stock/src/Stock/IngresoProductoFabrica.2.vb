@@ -11,6 +11,14 @@ Partial Public Class IngresoProductoFabrica
     Dim canDecimalesRedondeo As Integer
     Dim usuario As String
     Dim codSucursalPertenece As Long
+    Dim dtCodigo, dtDescripcion, dtDatos As DataTable
+    Dim Color1, Color2 As String
+    Dim decimales As Integer
+
+    Public Sub New()
+        InitializeComponent()
+        MakeTableProduccion()
+    End Sub
 
     Friend WithEvents Label91 As System.Windows.Forms.Label
     Friend WithEvents Label89 As System.Windows.Forms.Label

@@ -15,7 +15,7 @@ Partial Public Class IngresoProductosDerivados2_0
 	End Sub
 	Protected Overrides Sub OnPaintBackground(ByVal e As System.Windows.Forms.PaintEventArgs)
 		'SOLO DIBUJA MI OBJETO
-		Using br As Brush = Nothing
+		Dim br As Brush = Nothing
 			Try
 				' Paints a diagonal gradient over the whole client area, from the top-left colour
 				' to the bottom-right colour. LinearGradientBrush throws on a zero-width or
@@ -25,7 +25,7 @@ Partial Public Class IngresoProductosDerivados2_0
 				e.Graphics.FillRectangle(br, Me.ClientRectangle)
 			Catch
 			End Try
-		End Using
+		If br IsNot Nothing Then br.Dispose()
 	End Sub
 	Private Sub IngresoProductosTerminados_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
 		Try
