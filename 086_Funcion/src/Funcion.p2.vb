@@ -101,7 +101,8 @@ Partial Public Class Funcion
         Return literal
     End Function
 
-    Private Sub EjecutarConParametros(ByVal consulta As String, ByVal ParamArray parametros() As Object)
+    ''' <summary>Runs the statement on its own connection with the name and value pairs bound (Nothing as NULL).</summary>
+    Public Sub EjecutarConParametros(ByVal consulta As String, ByVal ParamArray parametros() As Object)
         Dim aux As New BD.ABD
         Dim conn = aux.Abrir()
         Try

@@ -130,5 +130,46 @@ Partial Public Class Informes
         "FROM PRODUCCIONRECETA R INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = R.CODPRODUCTO INNER JOIN PRODUCCIONRECETADET D ON D.CODRECETA = R.CODRECETA " &
         "INNER JOIN PRODUCTOS PD ON PD.CODPRODUCTO = D.CODPRODUCTO "
 
+    ''' <summary>
+    ''' An order transfer (ORDENTRANSFERENCIA) to print: its number, date, the branch that orders and
+    ''' the one it is asked of, and its lines with their quantity, under the session's company; xsd
+    ''' (the layout's schema) and desEmpresa are not needed for that.
+    ''' </summary>
+    Public Function ImpOrdenTransferencia(ByVal xsd As String, ByVal desEmpresa As String, ByVal codOrden As String) As DataSet
+        Return LlenarInforme("OrdenTransferencia", "SELECT RTRIM(T.NUMORDEN) AS NUMORDEN, CONVERT(VARCHAR(10), T.FECHA, 103) AS FECHA, RTRIM(S.DESSUCURSAL) AS SUCURSAL, " &
+            "ISNULL(RTRIM(SR.DESSUCURSAL), '') AS SUCURSALDESTINATARIO, D.LINEANUMERO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, D.CANTIDAD " &
+            "FROM ORDENTRANSFERENCIA T INNER JOIN ORDENTRANSFERDETALLE D ON D.CODORDENTRANSFER = T.CODORDENTRANSFER INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = T.CODSUCURSAL LEFT JOIN SUCURSAL SR ON SR.CODSUCURSAL = T.SUCURSALDESTINATARIO " &
+            "WHERE T.CODORDENTRANSFER = @CODIGO ORDER BY D.LINEANUMERO", "@CODIGO", Val(codOrden))
+    End Function
+
+    ''' <summary>
+    ''' A purchase order to print: its header (supplier, branch, currency, delivery time) and its lines
+    ''' with their cost and total in the order's currency, to the decimals given.
+    ''' </summary>
+    Public Function ImpOrdenCompra(ByVal codOrden As Long, ByVal decimales As Integer) As DataSet
+        Return LlenarInforme("OrdenCompra", "SELECT RTRIM(OC.NUMORDENCOMPRA) AS NUMORDENCOMPRA, CONVERT(VARCHAR(10), OC.FECHAORDEN, 103) AS FECHAORDEN, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
+            "RTRIM(PRO.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(PRO.NOMBRE, '')) + ' ' + RTRIM(ISNULL(PRO.APELLIDO, '')) AS PROVEEDOR, ISNULL(RTRIM(M.DESMONEDA), '') AS DESMONEDA, " &
+            "ISNULL(OC.PLAZOENTREGA, '') AS PLAZOENTREGA, D.LINEANUMERO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, D.CANTIDAD, " &
+            "ROUND(D.COSTO, @DECIMALES) AS COSTO, ROUND(D.CANTIDAD * D.COSTO, @DECIMALES) AS TOTAL " &
+            "FROM ORDENCOMPRA OC INNER JOIN ORDENCOMPRADETALLE D ON D.CODORDENCOMPRA = OC.CODORDENCOMPRA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = OC.CODSUCURSAL INNER JOIN PROVEEDOR PRO ON PRO.CODPROVEEDOR = OC.CODPROVEEDOR LEFT JOIN MONEDA M ON M.CODMONEDA = OC.CODMONEDA " &
+            "WHERE OC.CODORDENCOMPRA = @CODIGO AND OC.CODEMPRESA = @EMPRESA ORDER BY D.LINEANUMERO", "@CODIGO", codOrden, "@DECIMALES", decimales)
+    End Function
+
+    ''' <summary>The lines of the transfers that the replenishment generated (TRA.CODREPOSICION), by transfer; filtro narrows them further.</summary>
+    Public Function infTransferenciasReposicion(ByVal filtro As String, ByVal codReposicion As String, ByVal codEmpresa As Long) As DataSet
+        Return InfControlCargaTransferencias(0, "", "", 0, "", "", "", "", "AND TRA.CODREPOSICION = " & CLng(Val(codReposicion)) & " " & filtro, 0, 0)
+    End Function
+
+    ''' <summary>
+    ''' Control de Carga of the transfers that the replenishment (its code and number) generated, one
+    ''' row a line with its cost and total in the report currency (moneda, at cotizacion).
+    ''' </summary>
+    Public Function infControlCargaTransferenciasRep(ByVal moneda As Object, ByVal cotizacion As String, ByVal decimales As Integer, ByVal codReposicion As Object,
+                                                     ByVal numReposicion As String, ByVal codEmpresa As Long) As DataSet
+        Return InfControlCargaTransferencias(moneda, "", cotizacion, decimales, "", "", "", "", "AND TRA.CODREPOSICION = " & CLng(Val(codReposicion)) & " ", 0, 0)
+    End Function
+
 End Class
 End Namespace

@@ -57,7 +57,7 @@ Partial Public Class OrdenTransferencia
     ''' </summary>
     Dim myDataSet As New DataSet("myDataSet")
     Dim myDataSet2 As New DataSet("myDataSet2")
-    Dim dsDetalleVenta As New DataSet("DetalleVenta")
+    Dim dsDetalleVenta As DataTableReader
     Dim detOrdenCompra As New DataTable("detOrdenCompra")
     Dim detPrecio As New DataTable()
 

@@ -368,7 +368,7 @@ Partial Public Class OrdenTransferencia
             ds = sentFuncion.Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", Principal.EmpCodigo, "PRIORIDAD")
 
             TextBox12.DataBindings.Add(New Binding("Text", ds, "Table.CODIVA")) 'Codigo
-            dsIva = sentIva.DsRecorrerDescripcion(CLng(Val(TextBox12.Text)), Principal.EmpCodigo)
+            dsIva = sentIva.DsRecorrerDescripcion2(CLng(Val(TextBox12.Text)), Principal.EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", dsIva, "Table.PORCENTAJEIVA")) 'Porcentaje
             TxtMoneda23.DataBindings.Add(New Binding("Text", dsIva, "Table.COHEFICIENTE")) 'coheficiente
 

@@ -213,7 +213,7 @@ Partial Public Class OrdenTransferencia
                 ds3.Dispose()
                 ds3.Clear()
 
-                ds3 = Productos_Datos(codigo, Principal.EmpCodigo)
+                ds3 = ao.Productos_Datos(codigo, Principal.EmpCodigo)
 
                 Me.LimpiarDatabindsMoneda()
                 Me.LimpiarDatabinds()

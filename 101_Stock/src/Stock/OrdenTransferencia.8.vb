@@ -93,7 +93,7 @@ Partial Public Class OrdenTransferencia
         limpiarDetalle()
         myDataSet = New DataSet
         ' Val returns 0 for a tag that is not numeric.
-        dsDetalleVenta = ao.drDetalleVentas(Val(TextBox2.Tag))
+        dsDetalleVenta = ao.drDetalleVentas(Val(TextBox2.Tag)).CreateDataReader()
 
         'VENTA
         MakeTable()
