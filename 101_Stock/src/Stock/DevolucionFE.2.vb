@@ -545,6 +545,7 @@ Partial Public Class DevolucionFE
         ' Fecha1.FechaCadena.
         Fecha1.Text = Now.ToShortDateString
         MonedaPredeterminada()
+        If CALCIVA = 1 Then IvaPredeterminado()
         ' Arms txtFocus so that focusing it adds a new detail line.
         txtFocus.Text = "agregarNuevoDetalle()"
         DeshabilitarBotones()

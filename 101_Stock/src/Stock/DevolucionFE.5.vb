@@ -284,6 +284,8 @@ Partial Public Class DevolucionFE
 
             End If
         End If
+        ' The sale's lines, whose quantities and prices the returned lines take.
+        If Val(TextBox7.Tag) > 0 Then CargarDetalleVenta()
     End Sub
     Private Sub TextBox6_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox6.Validated
         Dim Etiqueta As New Label

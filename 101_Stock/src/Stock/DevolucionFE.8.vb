@@ -330,7 +330,7 @@ Partial Public Class DevolucionFE
             .TxtMoneda6.TextoSQL(CDec(TxtMoneda2.Text))
             .TxtMoneda4.TextoSQL(importe)
 
-            .TextBox10.Tag = funcion.Validar_Tabla("CODCOBRADOR", "CLIENTES", "CODCLIENTE", .TextBox2.Tag, EmpCodigo)
+            .TextBox10.Tag = funcion.Validar_Tabla("CODCOBRADOR", "CLIENTES", "CODCLIENTE", .TextBox3.Tag, EmpCodigo)
             .TextBox10.Text = funcion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", .TextBox10.Tag, EmpCodigo)
 
             .TextBox26.Visible = True
@@ -402,7 +402,7 @@ Partial Public Class DevolucionFE
             .TxtMoneda6.TextoSQL(CDec(TxtMoneda2.Text))
             .TxtMoneda4.TextoSQL(importe)
 
-            .TextBox10.Tag = funcion.Validar_Tabla("CODCOBRADOR", "CLIENTES", "CODCLIENTE", .TextBox2.Tag, EmpCodigo)
+            .TextBox10.Tag = funcion.Validar_Tabla("CODCOBRADOR", "CLIENTES", "CODCLIENTE", .TextBox3.Tag, EmpCodigo)
             .TextBox10.Text = funcion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", .TextBox10.Tag, EmpCodigo)
 
             .TextBox26.Visible = True
@@ -470,7 +470,7 @@ Partial Public Class DevolucionFE
             .TxtMoneda6.TextoSQL(CDec(TxtMoneda2.Text))
             .TxtMoneda4.TextoSQL(importe)
 
-            .TextBox10.Tag = funcion.Validar_Tabla("CODCOBRADOR", "CLIENTES", "CODCLIENTE", .TextBox2.Tag, EmpCodigo)
+            .TextBox10.Tag = funcion.Validar_Tabla("CODCOBRADOR", "CLIENTES", "CODCLIENTE", .TextBox3.Tag, EmpCodigo)
             .TextBox10.Text = funcion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", .TextBox10.Tag, EmpCodigo)
 
             .TextBox26.Visible = True

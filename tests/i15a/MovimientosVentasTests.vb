@@ -1,0 +1,274 @@
+Imports System.Data.SqlClient
+Imports System.IO
+Imports CrystalDecisions.Shared
+Imports Stock
+Imports Xunit
+
+<CollectionDefinition("I15aMovimientosVentas")>
+Public Class I15aMovimientosVentasCollection
+    Implements ICollectionFixture(Of SqlServerFixture)
+End Class
+
+''' <summary>
+''' The Movimientos and sales menus (MDIStock2.6, MDIStock2.7) from the logged-in main window on the
+''' SQL Server stand-in: a sale through Ventas (Show Room), a return through DevolucionFE with the
+''' customer's receipt it opens, a sale that Ventas refuses, and each item of the menus opening its
+''' screen. The currencies 1 and 2 at 1 today, VAT 10, a customer with a seller and a collector, the
+''' default carrier (supplier 15), two products with 10 in stock and this machine's (001) range of
+''' credit sales (CRE, last 4716) and of credit notes (NC).
+''' </summary>
+<Collection("I15aMovimientosVentas")>
+Public Class MovimientosVentasTests
+
+    Private ReadOnly servidor As SqlServerFixture
+
+    Public Sub New(ByVal servidor As SqlServerFixture)
+        Me.servidor = servidor
+        If CLng(Valor("SELECT COUNT(*) FROM PRODUCTOS WHERE CODPRODUCTO = 151")) > 0 Then Return
+        For Each sql As String In {
+            "INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, DECIMALES, PRIORIDAD) VALUES (1, 1, 'GS', 'GUARANIES', 0, 1), (2, 1, 'US', 'DOLARES', 2, 0)",
+            "INSERT INTO COTIZACION (CODMONEDA, CODEMPRESA, FECHAMOVIMIENTO, FACTORVENTA, FACTORCOBRO) VALUES (1, 1, @HOY, 1, 1), (2, 1, @HOY, 1, 1)",
+            "INSERT INTO IVA (CODIVA, CODEMPRESA, NUMIVA, DESIVA, PORCENTAJEIVA, COHEFICIENTE, PRIORIDAD) VALUES (15, 1, '10', 'IVA 10', 10, 1.1, 1)",
+            "INSERT INTO DESCUENTOPRODUCTO (CODDESCUENTO, CODEMPRESA, NUMDESCUENTO, PORCENTAJEDESCUENTO) VALUES (15, 1, '0', 0)",
+            "INSERT INTO TIPOCOMPROBANTE (CODCOMPROBANTE, CODEMPRESA, NUMTIPOCOMPRO, DESCOMPROBANTE, ELECTRONICO) VALUES (151, 1, 'CRE', 'CREDITO', 0), (152, 1, 'NC', 'NOTA DE CREDITO', 0)",
+            "INSERT INTO DETPC (IP, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, RANGO1, RANGO2, ULTIMO, IMPRESORA) VALUES ('001', 1, 1, 151, 1, 9999, 4716, '')",
+            "INSERT INTO TIPOFORMACOBRO (CODFORCOBRO, CODEMPRESA, NUMFORCOBRO, DESFORCOBRO) VALUES (15, 1, 'NC', 'NOTA DE CREDITO')",
+            "INSERT INTO PROVEEDOR (CODPROVEEDOR, CODEMPRESA, NUMPROVEEDOR, APELLIDO, NOMBRE, RUC) VALUES (15, 1, '15', 'TRANSPORTES', 'SA', '80000015-1')",
+            "INSERT INTO VENDEDOR (CODVENDEDOR, CODEMPRESA, NUMVENDEDOR, DESVENDEDOR) VALUES (15, 1, '15', 'ANA')",
+            "INSERT INTO COBRADOR (CODCOBRADOR, CODEMPRESA, NUMCOBRADOR, DESCOBRADOR) VALUES (15, 1, '15', 'LUIS')",
+            "INSERT INTO TIPOCLIENTE (CODTIPOCLIENTE, CODEMPRESA, NUMTIPOCLIENTE, DESTIPOCLIENTE) VALUES (15, 1, 'CONS', 'CONSUMIDOR')",
+            "INSERT INTO CLIENTES (CODCLIENTE, CODEMPRESA, NUMCLIENTE, APELLIDO, NOMBRE, CODTIPOCLIENTE, CODVENDEDOR, CODCOBRADOR, DIASVENCIMIENTO, LIMCREDITO) VALUES (15, 1, '15', 'PEREZ', 'JUAN', 15, 15, 15, 30, 0)",
+            "INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, PRODUCTOACTIVO, DESPRODUCTO, CODMONEDA, CODIVA, CODDESCUENTO, ULTIMOCOSTO, COSTOPP, PORCENCOMI) " &
+                "VALUES (151, 1, '151', 1, 'YERBA', 1, 15, 15, 500, 500, 0), (152, 1, '152', 1, 'AZUCAR', 1, 15, 15, 500, 500, 0)",
+            "INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, CANTIDAD) VALUES (151, 1, 10), (152, 1, 10)"}
+            Valor(sql)
+        Next
+    End Sub
+
+    Private Function Valor(ByVal sql As String) As Object
+        Using cnn As New SqlConnection(servidor.ConnectionString)
+            cnn.Open()
+            Dim cmd As New SqlCommand(sql, cnn)
+            cmd.Parameters.AddWithValue("@HOY", Today)
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>Raises the control's event through its On... method, as leaving or entering it does.</summary>
+    Private Shared Sub Evento(ByVal control As Control, ByVal metodo As String)
+        GetType(Control).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Types the text into the box and leaves it: its Validated handlers run.</summary>
+    Private Shared Sub Escribir(ByVal caja As Control, ByVal texto As String)
+        caja.Text = texto
+        Evento(caja, "OnValidated")
+    End Sub
+
+    ''' <summary>
+    ''' Runs accion on the screen shown by a menu item; each other modal form it shows is answered:
+    ''' the customer's receipt is saved with its own button, the rest get respuesta's answer to their
+    ''' text (Nothing: No). Returns the texts of those forms.
+    ''' </summary>
+    Private Shared Function Respondiendo(ByVal pantalla As Form, ByVal accion As Action, ByVal respuesta As Func(Of String, DialogResult)) As List(Of String)
+        Dim textos As New List(Of String)
+        Using reloj As New Timer With {.Interval = 150}
+            AddHandler reloj.Tick, Sub()
+                                       For Each abierto In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f IsNot pantalla).ToArray()
+                                           Dim campo = abierto.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                           Dim texto = If(campo Is Nothing, abierto.Text, CStr(campo.GetValue(abierto)))
+                                           textos.Add(texto)
+                                           If TypeOf abierto Is CobroCliente Then
+                                               CType(abierto, CobroCliente).cmdGrabar.PerformClick()
+                                           Else
+                                               abierto.DialogResult = If(respuesta Is Nothing, DialogResult.No, respuesta(texto))
+                                           End If
+                                       Next
+                                   End Sub
+            reloj.Start()
+            accion()
+        End Using
+        Return textos
+    End Function
+
+    ''' <summary>Enters a product line: its code, quantity and price, and adds it.</summary>
+    Private Shared Sub Linea(ByVal pantalla As Ventas, ByVal codigo As String, ByVal cantidad As String, ByVal precio As String)
+        Escribir(pantalla.TextBox9, codigo)
+        pantalla.TxtMoneda3.Text = cantidad
+        pantalla.TxtMoneda4.Text = precio
+        Evento(pantalla.TxtMoneda4, "OnValidated")
+        pantalla.txtFocus.Text = "linea"
+        Evento(pantalla.txtFocus, "OnGotFocus")
+    End Sub
+
+    ''' <summary>
+    ''' Ventas from Movimientos > Ventas > Show Room: a cash sale to customer 15 of 2 × 1.000 of each
+    ''' product is stored with the next number of the machine's range, its lines and its totals (the VAT
+    ''' included in the price: 4.000 with the VAT), takes the quantities from the branch's
+    ''' stock and shows in Informes > Ventas > Facturas Emitidas.
+    ''' </summary>
+    <Fact>
+    Public Sub Venta_DeDosProductos_GuardaLineasYTotales_MueveElStock_YTomaElNumeroDelRango()
+        Dim stock = Function(producto As Integer) CDec(Valor("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODSUCURSAL = 1 AND CODPRODUCTO = " & producto))
+        Dim antes = {stock(151), stock(152)}
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim textos As List(Of String) = Nothing
+            Sesion.Pulsar("ShowRoomToolStripMenuItem",
+                          Sub(f) textos = Respondiendo(f, Sub()
+                                                              Dim v = CType(f, Ventas)
+                                                              v.cmdNuevo.PerformClick()
+                                                              Escribir(v.TextBox2, "15")
+                                                              Escribir(v.TextBox3, "CRE")
+                                                              v.RadioButton1.Checked = True
+                                                              Linea(v, "151", "2", "1000")
+                                                              Linea(v, "152", "2", "1000")
+                                                              v.cmdGrabar.PerformClick()
+                                                          End Sub, Nothing))
+            Assert.Equal("4717|15|0|4000|2", CStr(Valor("SELECT RTRIM(NUMVENTA) + '|' + CONVERT(VARCHAR, CODCLIENTE) + '|' + CONVERT(VARCHAR, MODALIDADPAGO) + '|' + " &
+                                                        "CONVERT(VARCHAR, CONVERT(INT, TOTALGRAVADA + TOTALIVA)) + '|' + CONVERT(VARCHAR, (SELECT COUNT(*) FROM VENTASDETALLE D WHERE D.CODVENTA = V.CODVENTA)) " &
+                                                        "FROM VENTAS V WHERE NUMVENTA = '4717'")))
+            Assert.Equal({antes(0) - 2, antes(1) - 2}, {stock(151), stock(152)})
+            Assert.Equal(4717L, CLng(Valor("SELECT ULTIMO FROM DETPC WHERE IP = '001' AND CODCOMPROBANTE = 151")))
+            ' Informes > Ventas > Facturas Emitidas, this month's sales.
+            Sesion.Abrir()
+            Dim listado = Sesion.Pulsar("FacturasEmitidasToolStripMenuItem")
+            Principal.reporte = Nothing
+            Sesion.Cerrar(AddressOf CType(listado.Controls.Find("cmdMostrar", True).First(), Button).PerformClick)
+            Using lector As New StreamReader(CType(Principal.reporte, CrystalDecisions.CrystalReports.Engine.ReportDocument).ExportToStream(ExportFormatType.CharacterSeparatedValues))
+                Assert.Contains("4717", lector.ReadToEnd())
+            End Using
+            Principal.Ver?.Close()
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Ventas checks the sale before storing it: with no customer, Grabar answers "No ha seleccionado un
+    ''' Cliente" and neither the sale nor the range's last number moves.
+    ''' </summary>
+    <Fact>
+    Public Sub Venta_SinCliente_LoAvisaYNoGuardaNada()
+        Dim ventas = CLng(Valor("SELECT COUNT(*) FROM VENTAS"))
+        Dim ultimo = CLng(Valor("SELECT ULTIMO FROM DETPC WHERE IP = '001' AND CODCOMPROBANTE = 151"))
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim aviso As String = Nothing
+            Sesion.Pulsar("ShowRoomToolStripMenuItem",
+                          Sub(f) Respondiendo(f, Sub()
+                                                     Dim v = CType(f, Ventas)
+                                                     v.cmdNuevo.PerformClick()
+                                                     Escribir(v.TextBox3, "CRE")
+                                                     Linea(v, "151", "1", "1000")
+                                                     v.cmdGrabar.PerformClick()
+                                                     aviso = Principal.MDI.WinPopup1.WinPopupMensaje
+                                                 End Sub, Nothing))
+            Principal.MDI.Dispose()
+            Assert.Equal("No ha seleccionado un Cliente", aviso)
+        End Using
+        Assert.Equal(ventas, CLng(Valor("SELECT COUNT(*) FROM VENTAS")))
+        Assert.Equal(ultimo, CLng(Valor("SELECT ULTIMO FROM DETPC WHERE IP = '001' AND CODCOMPROBANTE = 151")))
+    End Sub
+
+    ''' <summary>
+    ''' DevolucionFE from Movimientos > Devolucion de Venta: one of the two products of a cash sale comes
+    ''' back; the return is stored, its quantity goes back to the branch's stock, and the customer's
+    ''' receipt (CobroCliente) that it opens keeps the credit note on account: a receipt on account (TIPCOBRO
+    ''' 0) for the amount returned, paid with the note.
+    ''' </summary>
+    <Fact>
+    Public Sub Devolucion_DeUnProductoDeUnaVentaContado_LoDevuelveAlStock_YDejaLaNotaDeCreditoACuenta()
+        If CLng(Valor("SELECT COUNT(*) FROM VENTAS WHERE CODVENTA = 1501")) = 0 Then
+            Valor("INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODSUCURSAL, CODCLIENTE, CODVENDEDOR, CODCOMPROBANTE, CODMONEDA, NUMVENTA, FECHAVENTA, MODALIDADPAGO, " &
+                  "COTIZACION1, COTIZACION2, TOTALEXENTA, TOTALGRAVADA, TOTALIVA, TOTALDESCUENTO, ESTADO) VALUES (1501, 1, 1, 15, 15, 151, 1, '1501', @HOY, 0, 1, 1, 0, 3636, 364, 0, 0)")
+            Valor("INSERT INTO VENTASDETALLE (CODVENTA, LINEANUMERO, CODPRODUCTO, CODMONEDA, CANTIDADVENTA, PRECIOVENTABRUTO, PRECIOVENTANETO, PRECIOVENTALISTA, COSTOULTIMO, " &
+                  "COSTOPROMEDIO, IVA, [DESC], PORCENCOMI) VALUES (1501, 1, 151, 1, 2, 1000, 909, 1000, 500, 500, 10, 0, 0), (1501, 2, 152, 1, 2, 1000, 909, 1000, 500, 500, 10, 0, 0)")
+        End If
+        Dim stock = CDec(Valor("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 151 AND CODSUCURSAL = 1"))
+        Dim textos As List(Of String) = Nothing
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Sesion.Pulsar("DevolucionDeVentaToolStripMenuItem",
+                          Sub(f) textos = Respondiendo(f, Sub()
+                                                              Dim d = CType(f, DevolucionFE)
+                                                              Escribir(d.TextBox3, "NC")
+                                                              Escribir(d.TextBox4, "001001000123")
+                                                              Escribir(d.TextBox2, "15")
+                                                              Escribir(d.TextBox8, "CRE")
+                                                              Escribir(d.TextBox7, "1501")
+                                                              Escribir(d.TextBox9, "151")
+                                                              d.TxtMoneda3.Text = "1"
+                                                              Evento(d.TxtMoneda3, "OnValidated")
+                                                              d.txtFocus.Text = "linea"
+                                                              Evento(d.txtFocus, "OnGotFocus")
+                                                              d.cmdGrabar.PerformClick()
+                                                          End Sub, Function(texto) If(texto.Contains("todo el detalle"), DialogResult.No, DialogResult.Yes)))
+            Principal.MDI.Dispose()
+        End Using
+        Assert.Contains("Cobro de Clientes", textos)
+        Assert.Equal("1|1", CStr(Valor("SELECT CONVERT(VARCHAR, COUNT(*)) + '|' + CONVERT(VARCHAR, CONVERT(INT, SUM(DD.CANTIDADDEVUELTA))) FROM DEVOLUCION D " &
+                                       "INNER JOIN DEVOLUCIONDETALLE DD ON DD.CODDEVOLUCION = D.CODDEVOLUCION WHERE D.CODVENTA = 1501 AND DD.CODPRODUCTO = 151")))
+        Assert.Equal(stock + 1, CDec(Valor("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 151 AND CODSUCURSAL = 1")))
+        Assert.Equal("0|1000|15|001001000123", CStr(Valor("SELECT RTRIM(C.TIPCOBRO) + '|' + CONVERT(VARCHAR, CONVERT(INT, C.IMPORTECOBRO)) + '|' + CONVERT(VARCHAR, C.CODCLIENTE) + '|' + " &
+                                                          "RTRIM(N.NUMNOTACREDITO) FROM COBRANZAS C INNER JOIN NOTACREDITO N ON N.CODCOBRANZA = C.CODCOBRANZA")))
+    End Sub
+
+    ''' <summary>
+    ''' Each item of the Movimientos and sales menus (and the other items of their handler files) opens its
+    ''' screen, as a dialog or as a window of the main one.
+    ''' </summary>
+    <Theory>
+    <InlineData("AjusteToolStripMenuItem", "Ajustes")>
+    <InlineData("InventarioToolStripMenuItem", "Inventario")>
+    <InlineData("TransferenciaToolStripMenuItem", "Transferencia")>
+    <InlineData("OrdenCompraToolStripMenuItem", "OrdenCompra")>
+    <InlineData("CompraToolStripMenuItem", "CompraCOPIAconretencion")>
+    <InlineData("DevolucionDeCompraToolStripMenuItem", "CompraImportacion")>
+    <InlineData("VentaMayoristaToolStripMenuItem", "Ventas")>
+    <InlineData("ShowRoomToolStripMenuItem", "Ventas")>
+    <InlineData("VentasCuotasToolStripMenuItem", "Ventas")>
+    <InlineData("DevolucionDeVentaToolStripMenuItem", "DevolucionFE")>
+    <InlineData("RecetaToolStripMenuItem", "DevolucionCompra")>
+    <InlineData("PedidosNorvodorMovilToolStripMenuItem", "PresupuestoVenta2")>
+    <InlineData("CocinaToolStripMenuItem", "PresupuestoLordalix")>
+    <InlineData("EstadoRepartoToolStripMenuItem", "frmEstadoReparto")>
+    <InlineData("RubroDeClienteToolStripMenuItem", "RubroCliente")>
+    <InlineData("TiposDeNotificacionesToolStripMenuItem", "TipoNotificaciones")>
+    <InlineData("ActualizarLimiteDeCreditoToolStripMenuItem", "ProcesoActualizacionLimiteCredito")>
+    <InlineData("ConsultaProductosToolStripMenuItem", "BuscadoresGrilla")>
+    <InlineData("ConsultaPreciosToolStripMenuItem", "BuscadoresGrilla")>
+    Public Sub ElItemDelMenu_AbreSuPantalla(ByVal item As String, ByVal pantalla As String)
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim antes = Principal.MDI.MdiChildren
+            Dim opcion = CType(GetType(MDIStock2).GetProperty(item, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Principal.MDI), ToolStripItem)
+            Dim dialogo As Form = Nothing
+            ' The message boxes and the dialogs over the screen are closed; the screen shown as a dialog is
+            ' closed once it has finished loading: when it has been shown if it opened dialogs while loading.
+            Dim mostrada, anidados As Boolean
+            Using reloj As New Timer With {.Interval = 200}
+                AddHandler reloj.Tick, Sub()
+                                           Dim modales = Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToArray()
+                                           For Each abierto In modales
+                                               If dialogo Is Nothing AndAlso abierto.GetType().DeclaringType IsNot GetType(MessageBox) Then
+                                                   dialogo = abierto
+                                                   AddHandler dialogo.Shown, Sub() mostrada = True
+                                               ElseIf abierto IsNot dialogo Then
+                                                   anidados = True
+                                                   abierto.Close()
+                                               End If
+                                           Next
+                                           If modales.Length = 1 AndAlso modales(0) Is dialogo AndAlso (mostrada OrElse Not anidados) Then dialogo.DialogResult = DialogResult.Cancel
+                                       End Sub
+                reloj.Start()
+                opcion.PerformClick()
+            End Using
+            Application.DoEvents()
+            Dim abierta = If(dialogo, Principal.MDI.MdiChildren.Except(antes).FirstOrDefault())
+            Principal.MDI.Dispose()
+            Assert.Equal(pantalla, abierta?.GetType().Name)
+        End Using
+    End Sub
+
+End Class
