@@ -104,9 +104,9 @@ Public Class MovimientosVentasTests
 
     ''' <summary>
     ''' Ventas from Movimientos > Ventas > Show Room: a cash sale to customer 15 of 2 × 1.000 of each
-    ''' product is stored with the next number of the machine's range, its lines and its totals (the VAT
-    ''' included in the price: 4.000 with the VAT), takes the quantities from the branch's
-    ''' stock and shows in Informes > Ventas > Facturas Emitidas.
+    ''' product is stored with the next number of the machine's range, its two lines and its total
+    ''' (4.000, taxed and VAT), takes the quantities from the branch's stock and shows in Informes >
+    ''' Ventas > Facturas Emitidas.
     ''' </summary>
     <Fact>
     Public Sub Venta_DeDosProductos_GuardaLineasYTotales_MueveElStock_YTomaElNumeroDelRango()
@@ -114,24 +114,24 @@ Public Class MovimientosVentasTests
         Dim antes = {stock(151), stock(152)}
         Using New Cultura("es-PY")
             Sesion.Abrir()
-            Dim textos As List(Of String) = Nothing
             Sesion.Pulsar("ShowRoomToolStripMenuItem",
-                          Sub(f) textos = Respondiendo(f, Sub()
-                                                              Dim v = CType(f, Ventas)
-                                                              v.cmdNuevo.PerformClick()
-                                                              Escribir(v.TextBox2, "15")
-                                                              Escribir(v.TextBox3, "CRE")
-                                                              v.RadioButton1.Checked = True
-                                                              Linea(v, "151", "2", "1000")
-                                                              Linea(v, "152", "2", "1000")
-                                                              v.cmdGrabar.PerformClick()
-                                                          End Sub, Nothing))
+                          Sub(f) Respondiendo(f, Sub()
+                                                     Dim v = CType(f, Ventas)
+                                                     v.cmdNuevo.PerformClick()
+                                                     Escribir(v.TextBox2, "15")
+                                                     Escribir(v.TextBox3, "CRE")
+                                                     v.RadioButton1.Checked = True
+                                                     Linea(v, "151", "2", "1000")
+                                                     Linea(v, "152", "2", "1000")
+                                                     v.cmdGrabar.PerformClick()
+                                                 End Sub, Nothing))
             Assert.Equal("4717|15|0|4000|2", CStr(Valor("SELECT RTRIM(NUMVENTA) + '|' + CONVERT(VARCHAR, CODCLIENTE) + '|' + CONVERT(VARCHAR, MODALIDADPAGO) + '|' + " &
                                                         "CONVERT(VARCHAR, CONVERT(INT, TOTALGRAVADA + TOTALIVA)) + '|' + CONVERT(VARCHAR, (SELECT COUNT(*) FROM VENTASDETALLE D WHERE D.CODVENTA = V.CODVENTA)) " &
                                                         "FROM VENTAS V WHERE NUMVENTA = '4717'")))
             Assert.Equal({antes(0) - 2, antes(1) - 2}, {stock(151), stock(152)})
             Assert.Equal(4717L, CLng(Valor("SELECT ULTIMO FROM DETPC WHERE IP = '001' AND CODCOMPROBANTE = 151")))
-            ' Informes > Ventas > Facturas Emitidas, this month's sales.
+            ' Informes > Ventas > Facturas Emitidas, this month's sales, from a new main window as the
+            ' listings' tests open them.
             Sesion.Abrir()
             Dim listado = Sesion.Pulsar("FacturasEmitidasToolStripMenuItem")
             Principal.reporte = Nothing
