@@ -205,7 +205,8 @@ Public Class RemisionTests
             Sesion.Abrir()
             Dim abiertas As New List(Of String)
             For Each opcion In pantallas
-                Dim pantalla = Sesion.Pulsar(opcion.Key)
+                ' Closing the delivery screen leaves its delivery point, whose lookup by a blank number fails on this stand-in (NUMSUCURSAL is numeric here).
+                Dim pantalla = Sesion.Pulsar(opcion.Key, Sub(f) If TypeOf f Is EntregaMercaderiaRemisionCOPIA2 Then CType(f, EntregaMercaderiaRemisionCOPIA2).TextBox37.Text = "1")
                 abiertas.Add(opcion.Key & "=" & pantalla?.GetType().Name & If(pantalla?.Text.StartsWith("Inutilizar"), " (inutiliza)", ""))
                 If pantalla IsNot Nothing AndAlso Not pantalla.IsDisposed Then pantalla.Close()
             Next
