@@ -108,4 +108,49 @@ Partial Public Class Devolucion
         Return comando.ExecuteReader(CommandBehavior.CloseConnection)
     End Function
 
+    ''' <summary>
+    ''' The serialised units (equipment by ESN, SIM cards, TPY cards) that a return brought back:
+    ''' back in stock (ESTADO 0) under the return. The tables are the screen's: ESN with CodDsn, the
+    ''' SIM cards with CodSimcard, the TPY cards with CodTpy (each the unit's code); any may be Nothing.
+    ''' </summary>
+    Public Sub GuardarSeries(ByVal cod_Devolucion As Long, ByVal equipos As DataTable, ByVal simcards As DataTable, ByVal tarjetas As DataTable)
+        For Each serie In {Tuple.Create(equipos, "EQUIPOSSTOCK", "CODEQUIPO", "CodDsn"), Tuple.Create(simcards, "SIMCCARDSTOCK", "CODSIMCARD", "CodSimcard"),
+                           Tuple.Create(tarjetas, "TPYSTOCK", "CODTPY", "CodTpy")}
+            If serie.Item1 Is Nothing Then Continue For
+            For Each unidad As DataRow In serie.Item1.Rows
+                If unidad.RowState = DataRowState.Deleted Then Continue For
+                Lector("UPDATE " & serie.Item2 & " SET ESTADO = 0, CODDEVOLUCION = @DEVOLUCION WHERE " & serie.Item3 & " = @UNIDAD",
+                       "@DEVOLUCION", cod_Devolucion, "@UNIDAD", Val(unidad(serie.Item4).ToString)).Close()
+            Next
+        Next
+    End Sub
+
+    Public Function CargarDsn(ByVal cod_Devolucion As Long) As DataTable
+        Return Series("SELECT S.CODEQUIPO AS CodDsn, S.CODPRODUCTO AS CodProducto, RTRIM(P.DESPRODUCTO) AS Descripcion, RTRIM(S.ESN) AS ESN, 1 AS Cantidad " &
+                      "FROM EQUIPOSSTOCK S INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = S.CODPRODUCTO WHERE S.CODDEVOLUCION = @DEVOLUCION", cod_Devolucion)
+    End Function
+
+    Public Function CargarSimCard(ByVal cod_Devolucion As Long) As DataTable
+        Return Series("SELECT S.CODSIMCARD AS CodSimcard, S.CODPRODUCTO AS CodProducto, RTRIM(P.DESPRODUCTO) AS Descripcion, RTRIM(S.NUMSINCARD) AS NUMSIMCARD, 1 AS Cantidad, '' AS NumTelefono " &
+                      "FROM SIMCCARDSTOCK S INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = S.CODPRODUCTO WHERE S.CODDEVOLUCION = @DEVOLUCION", cod_Devolucion)
+    End Function
+
+    Public Function CargarTpy(ByVal cod_Devolucion As Long) As DataTable
+        Return Series("SELECT S.CODTPY AS CodTpy, S.CODPRODUCTO AS CodProducto, RTRIM(P.DESPRODUCTO) AS Descripcion, RTRIM(S.NUMPTY) AS NUMTPY, 1 AS Cantidad " &
+                      "FROM TPYSTOCK S INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = S.CODPRODUCTO WHERE S.CODDEVOLUCION = @DEVOLUCION", cod_Devolucion)
+    End Function
+
+    ''' <summary>The units of a return, numbered (Lin) as the screen numbers its lines.</summary>
+    Private Function Series(ByVal consulta As String, ByVal cod_Devolucion As Long) As DataTable
+        Dim tabla As New DataTable
+        tabla.Columns.Add("Lin", GetType(Long))
+        Using filas = Lector(consulta, "@DEVOLUCION", cod_Devolucion)
+            tabla.Load(filas)
+        End Using
+        For i As Integer = 0 To tabla.Rows.Count - 1
+            tabla.Rows(i)("Lin") = i + 1
+        Next
+        Return tabla
+    End Function
+
 End Class

@@ -56,15 +56,13 @@ Partial Public Class Informes
                       "DESDE3", (desde3 & " " & desDesde3).Trim, "HASTA3", (hasta3 & " " & desHasta3).Trim, "DESDE4", (desde4 & " " & desDesde4).Trim, "HASTA4", (hasta4 & " " & desHasta4).Trim))
     End Function
 
-    ''' <summary>The return's credit note as the older return screens ask for it (with the branch they print): ImpNotaDeCreditoDE's.</summary>
-    Public Function ImpDevolucion(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal desSucursal As String,
-                                  ByVal codDevolucion As Object, ByVal canDecimales As Integer) As DataSet
-        Return ImpNotaDeCreditoDE(codEmpresa, CLng(Val(codDevolucion)), canDecimales, esquema)
-    End Function
-
-    Public Function ImpNotaDeCreditoDE(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal esquema2 As String, ByVal codSucursal As Long,
-                                       ByVal desSucursal As String, ByVal codDevolucion As Long, ByVal canDecimales As Integer, ByVal ParamArray referencias() As String) As DataSet
-        Return ImpNotaDeCreditoDE(codEmpresa, codDevolucion, canDecimales, esquema)
+    ''' <summary>
+    ''' The return's credit note of the telephone stores' screen (DevolucionTORVELIX), which names its
+    ''' product lines apart (cards, SIM cards, equipment, express top-up): ImpDevolucion's.
+    ''' </summary>
+    Public Function ImpDevolucion(ByVal codDevolucion As Object, ByVal decimalesImporte As String, ByVal canDecimales As Integer, ByVal tarjetas As String,
+                                  ByVal simcard As String, ByVal esn As String, ByVal cargaExpres As String) As DataSet
+        Return ImpDevolucion(codDevolucion, canDecimales)
     End Function
 
     ''' <summary>

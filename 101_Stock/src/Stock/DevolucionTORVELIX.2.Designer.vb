@@ -7,7 +7,7 @@ Partial Public Class DevolucionTORVELIX
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(Devolucion))
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(DevolucionTORVELIX))
         Me.Label1 = New System.Windows.Forms.Label()
         Me.TextBox1 = New System.Windows.Forms.TextBox()
         Me.Label2 = New System.Windows.Forms.Label()

@@ -382,7 +382,7 @@ Partial Public Class DevolucionTORVELIX
             ' Binding is only used to copy the first row's CODIVA into TextBox12.
             TextBox12.DataBindings.Add(New Binding("Text", dsDatos, "Table.CODIVA"))
 
-            dtDatos = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text))
+            dtDatos = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text), EmpCodigo)
 
             TxtMoneda22.DataBindings.Add(New Binding("Text", dtDatos, "PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", dtDatos, "COHEFICIENTE"))
@@ -415,7 +415,7 @@ Partial Public Class DevolucionTORVELIX
             ' Unlike the VAT fields, this binding stays in place, so TextBox14.Tag follows the
             ' current row of dtDatos.
             TextBox14.DataBindings.Clear()
-            dtDatos = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
+            dtDatos = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo).Tables("Table")
 
             TextBox14.DataBindings.Add(New Binding("TAG", dtDatos, "CODPRIORIDAD"))
 

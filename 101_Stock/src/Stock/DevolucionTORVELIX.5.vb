@@ -278,7 +278,7 @@ Partial Public Class DevolucionTORVELIX
         Dim Cotizacion2 As Decimal
         Dim Precio As Decimal
 
-        detPrecio = sentVentas.Producto_Precio(CodProducto, EmpCodigo, CodSucursal)
+        detPrecio = sentVentas.Producto_Precio(CodProducto, EmpCodigo, CodSucursal).Tables("Table")
 
         fila = 0
         Precio = 0.0

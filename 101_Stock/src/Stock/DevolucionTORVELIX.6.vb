@@ -268,11 +268,7 @@ Partial Public Class DevolucionTORVELIX
             If CDec(codproducto) = detVentas.Rows(f - 1).Item("codproducto") Then
                 encontro = 1
                 canventa = detVentas.Rows(f - 1).Item("cantidad")
-                dr = sentDevolucion.cantidad_devuelta(TextBox7.Tag, TextBox9.Tag)
-                While dr.Read
-                    can_unidad = dr.Item("cantidaddevuelta")
-                End While
-                dr.Close()
+                can_unidad = sentDevolucion.cantidad_devuelta(TextBox7.Tag, TextBox9.Tag)
                 canventa -= can_unidad
                 prebruventa = detVentas.Rows(f - 1).Item("precioventabruto")
                 prenetventa = detVentas.Rows(f - 1).Item("precioventaneto")

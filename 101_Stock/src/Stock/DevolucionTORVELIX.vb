@@ -24,7 +24,7 @@ Partial Public Class DevolucionTORVELIX
     Private dtCodigo As DataTable
     Private dtDescripcion As DataTable
     Private detDevolucion As DataTable
-    Private detVentas As DataTable
+    Private detVentas As New DataTable
     Private detPrecio As DataTable
     ''' <summary>
     ''' A SqlDataReader keeps its connection busy until it is closed. Without MARS, that connection

@@ -537,8 +537,8 @@ Partial Public Class Devolucion_Telveza
 
         Dim report As New impNotaCreditoElectronica
 
-        ' Path now holds the DsBalance.xsd path and is passed in both path arguments.
-        report.SetDataSource(sentInformes.ImpNotaDeCreditoDE(Path, EmpCodigo, EmpDescripcion, Path, SucCodigo, SucDescripcion, CODVENTA, CANDECIMALESIMPORTE, "", "", "", "", ""))
+        ' Path now holds the DsBalance.xsd path, the layout's schema.
+        report.SetDataSource(sentInformes.ImpNotaDeCreditoDE(EmpCodigo, CODVENTA, CANDECIMALESIMPORTE, Path))
 
         report.PrintOptions.PrinterName = nomImpresora
         ' One copy of every page goes to nomImpresora; this path has no empty-name check.
@@ -562,7 +562,7 @@ Partial Public Class Devolucion_Telveza
 
         End Try
         Path = Path & "\DsBalance.xsd"
-        Return sentInformes.ImpDevolucion(Path, EmpCodigo, EmpDescripcion, SucCodigo, SucDescripcion, TextBox1.Text, candecimales)
+        Return sentInformes.ImpDevolucion(TextBox1.Text, candecimales)
     End Function
     ''' <summary>
     ''' Splits the return amount in TxtMoneda12 between open balances and an advance receipt. With a

@@ -23,5 +23,12 @@ Partial Module Principal
     ''' <summary>The enabling of the credit note's numbering (DETPC.HABTIMBRADO) that DevolucionNeta reads for its printing.</summary>
     Public HabTimbrado As String
 
+    ''' <summary>
+    ''' The product lines of the telephone stores' goods, which their screens treat apart: the cards
+    ''' (TARJETAS, with the express top-up product CARGAEXPRES), the equipment by ESN and the SIM cards;
+    ''' "0" while none is set.
+    ''' </summary>
+    Public TARJETAS As String = "0", ESN As String = "0", SIMCARD As String = "0", CARGAEXPRES As String = "0"
+
 End Module
 End Namespace

@@ -1,0 +1,16 @@
+-- i21: the serialised units (equipment, SIM cards, TPY cards) that a return brings back (DevolucionTORVELIX, SentDevolucion.Devolucion.GuardarSeries).
+CREATE TABLE EQUIPOSSTOCK (
+    CODEQUIPO NUMERIC(18,0) NOT NULL,
+    CODDEVOLUCION NUMERIC(18,0)
+)
+GO
+CREATE TABLE SIMCCARDSTOCK (
+    CODSIMCARD NUMERIC(18,0) NOT NULL,
+    CODDEVOLUCION NUMERIC(18,0)
+)
+GO
+CREATE TABLE TPYSTOCK (
+    CODTPY NUMERIC(18,0) NOT NULL,
+    CODDEVOLUCION NUMERIC(18,0)
+)
+GO
