@@ -1,4 +1,4 @@
--- i21: the serialised units (equipment, SIM cards, TPY cards) that a return brings back (DevolucionTORVELIX, SentDevolucion.Devolucion.GuardarSeries).
+-- i21: the returns as the return screens save them (SentDevolucion.Devolucion.insertar), and the serialised units (equipment, SIM cards, TPY cards) that a return brings back (DevolucionTORVELIX, Devolucion.GuardarSeries).
 CREATE TABLE EQUIPOSSTOCK (
     CODEQUIPO NUMERIC(18,0) NOT NULL,
     CODDEVOLUCION NUMERIC(18,0)
@@ -12,5 +12,30 @@ GO
 CREATE TABLE TPYSTOCK (
     CODTPY NUMERIC(18,0) NOT NULL,
     CODDEVOLUCION NUMERIC(18,0)
+)
+GO
+-- The return as SentDevolucion.Devolucion.insertar writes it (the return screens' save): its header and its lines.
+CREATE TABLE DEVOLUCION (
+    CODDEVOLUCION NUMERIC(18,0) NOT NULL,
+    CODUSUARIO NUMERIC(18,0),
+    PORCENTAJEDESCUENTO NUMERIC(18,5),
+    OBSERVACION VARCHAR(500),
+    IMPUTAIVA INT,
+    IMPUTAIRE INT,
+    IMPUTAIRP_RSP INT,
+    NOIMPUTA INT,
+    INICIOVALIDEZTIMBRADO VARCHAR(20),
+    SERIE VARCHAR(10),
+    CODMOTIVOEMISION NUMERIC(18,0),
+    CDC VARCHAR(60),
+    CODSUCURSALCOB NUMERIC(18,0)
+)
+GO
+CREATE TABLE DEVOLUCIONDETALLE (
+    CODDEVOLUCION NUMERIC(18,0) NOT NULL,
+    PRECIONETO NUMERIC(18,5),
+    COSTOPROMEDIO NUMERIC(18,5),
+    COSTOULTIMO NUMERIC(18,5),
+    [DESC] NUMERIC(18,5)
 )
 GO
