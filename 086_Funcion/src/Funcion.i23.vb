@@ -58,4 +58,10 @@ Partial Public Class Funcion
                              End Function)
     End Function
 
+    ''' <summary>The open restaurant tables: the customers with an open estimate (ESTADO 0), CODIGO the customer and NOMBRE its number, as table "Table".</summary>
+    Public Function mesasAbiertas(ByVal codigo_empresa As Long) As DataSet
+        Return Lista("SELECT DISTINCT C.CODCLIENTE AS CODIGO, RTRIM(C.NUMCLIENTE) AS NOMBRE FROM PRESUPUESTOVENTAS P INNER JOIN CLIENTES C ON C.CODCLIENTE = P.CODCLIENTE " &
+                     "WHERE P.ESTADO = 0 AND P.CODEMPRESA = @EMPRESA ORDER BY NOMBRE", "@EMPRESA", codigo_empresa)
+    End Function
+
 End Class

@@ -171,5 +171,28 @@ Partial Public Class Informes
         Return InfControlCargaTransferencias(moneda, "", cotizacion, decimales, "", "", "", "", "AND TRA.CODREPOSICION = " & CLng(Val(codReposicion)) & " ", 0, 0)
     End Function
 
+    ''' <summary>
+    ''' The kitchen's ticket of a table: the lines of detalles marked to print (Imprimir; their
+    ''' Cantidad and Desproducto) with the table and its waiter, printed on the printer named; none
+    ''' when no printer is named or no line is marked.
+    ''' </summary>
+    Public Sub imprimirDetalleMesaParaCocina(ByVal mesa As String, ByVal mozo As String, ByVal detalles As DataTable, ByVal impresora As String)
+        If impresora = "" Then Exit Sub
+        Dim comanda As New DataTable("Comanda")
+        For Each columna As String In {"MESA", "MOZO", "CANTIDAD", "DESCRIPCION"}
+            comanda.Columns.Add(columna)
+        Next
+        For Each linea As DataRow In detalles.Rows
+            If Not IsDBNull(linea("Imprimir")) AndAlso CBool(linea("Imprimir")) Then comanda.Rows.Add(mesa, mozo, linea("Cantidad"), linea("Desproducto"))
+        Next
+        If comanda.Rows.Count = 0 Then Exit Sub
+        Dim datos As New DataSet
+        datos.Tables.Add(comanda)
+        Dim ticket As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+        ticket.SetDataSource(datos)
+        ticket.PrintOptions.PrinterName = impresora
+        ticket.PrintToPrinter(1, False, 0, 0)
+    End Sub
+
 End Class
 End Namespace

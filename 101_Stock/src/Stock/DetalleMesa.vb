@@ -32,5 +32,23 @@ Public Class DetalleMesa
     Public Sub setTotalConsumoPendiente(ByVal importe As Decimal)
         totalConsumoPendiente = importe
     End Sub
+
+    ''' <summary>
+    ''' The table that is the customer codCliente, with its open estimate (if any), waiter, times and
+    ''' totals read through SentMesa.Mesa, as the table screens show it.
+    ''' </summary>
+    Public Shared Function DeCliente(ByVal codCliente As Long) As DetalleMesa
+        Dim mesa As New SentMesa.Mesa
+        Dim dm As New DetalleMesa With {.ClienteCodigo = codCliente}
+        dm.NombreMesa = funcion.Descripcion_Tabla("NUMCLIENTE", "CLIENTES", "CODCLIENTE", Str(codCliente), EmpCodigo)
+        dm.ClienteDescripcion = funcion.Descripcion_Tabla("NOMBRE", "CLIENTES", "CODCLIENTE", Str(codCliente), EmpCodigo)
+        dm.Presupuesto = mesa.getPresupuestoCodigo(codCliente)
+        dm.Mozo = mesa.getMozo(dm.Presupuesto)
+        dm.TiempoInicial = mesa.getTiempoInicial(dm.Presupuesto)
+        dm.TiempoUltimoConsumo = mesa.getTiempoUltimoConsumo(dm.Presupuesto)
+        dm.setTotalConsumoPendiente(mesa.getTotalConsumoPendiente(dm.Presupuesto))
+        dm.setTotalConsumo(mesa.getTotalConsumo(dm.Presupuesto))
+        Return dm
+    End Function
 End Class
 End Namespace

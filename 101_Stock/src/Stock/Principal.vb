@@ -413,6 +413,7 @@ Module Principal
                 If selectNodes.Attributes.GetNamedItem("key").Value = "PuntoExpedicion" Then PuntoExpedicion = selectNodes.Attributes.GetNamedItem("value").Value
                 If selectNodes.Attributes.GetNamedItem("key").Value = "IpMaquina3" Then IpMaquina3 = selectNodes.Attributes.GetNamedItem("value").Value
                 If selectNodes.Attributes.GetNamedItem("key").Value = "IpMaquina2" Then IpMaquina2 = selectNodes.Attributes.GetNamedItem("value").Value
+                If selectNodes.Attributes.GetNamedItem("key").Value = "ImpresoraRemota" Then nombreImpresoraRemota = selectNodes.Attributes.GetNamedItem("value").Value
             End If
         Next
 

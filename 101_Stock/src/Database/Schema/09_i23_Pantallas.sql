@@ -201,3 +201,10 @@ CREATE TABLE TRANFERENCIA (
     CODREPOSICION NUMERIC(18,0)
 )
 GO
+-- The restaurant tables (MesaDetalle, MesaDetalleRapida): a line's kitchen order and, once invoiced, its line in the sale.
+CREATE TABLE PRESUPUESTOVENTASDETALLE (
+    CODPRESUPUESTO NUMERIC(18,0) NOT NULL,
+    COMANDANUMERO VARCHAR(20),
+    LINEANUMEROVENTA NUMERIC(18,0)
+)
+GO
