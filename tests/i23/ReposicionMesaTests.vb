@@ -1,0 +1,72 @@
+Imports System.Data.SqlClient
+Imports Xunit
+
+''' <summary>
+''' The data parts that the screens M and O are the first to call: the automatic transfers of a
+''' replenishment (Orden de Compra por Reposición) and a restaurant table's account (the Mesa screens).
+''' </summary>
+<CollectionDefinition("i23")>
+Public Class I23Collection
+    Implements ICollectionFixture(Of SqlServerFixture)
+End Class
+
+<Collection("i23")>
+Public Class ReposicionMesaTests
+
+    Private ReadOnly servidor As SqlServerFixture
+
+    Public Sub New(ByVal servidor As SqlServerFixture)
+        Me.servidor = servidor
+        Ejecutar("IF NOT EXISTS (SELECT 1 FROM PRODUCTOS WHERE CODPRODUCTO = 23001) BEGIN " &
+                 "INSERT INTO IVA (CODIVA, CODEMPRESA, PORCENTAJEIVA, COHEFICIENTE) VALUES (23, 1, 10, 1.1) " &
+                 "INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO, CODIVA, CODMONEDA, ULTIMOCOSTO, COSTOPP) VALUES (23001, 1, '23001', 'PRODUCTO I23', 23, 1, 10, 9) " &
+                 "INSERT INTO SUCURSAL (CODSUCURSAL, CODEMPRESA, NUMSUCURSAL, DESSUCURSAL) VALUES (231, 1, '231', 'I23 A'), (232, 1, '232', 'I23 B') " &
+                 "INSERT INTO DETPC (IP, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, ULTIMO) VALUES ('I23', 1, 1, 245, 0) " &
+                 "INSERT INTO CLIENTES (CODCLIENTE, CODEMPRESA, NUMCLIENTE, APELLIDO) VALUES (23001, 1, 'M23', 'MESA 23') " &
+                 "INSERT INTO VENDEDOR (CODVENDEDOR, CODEMPRESA, NUMVENDEDOR, DESVENDEDOR) VALUES (23, 1, '23', 'MOZO I23') END")
+    End Sub
+
+    Private Function Ejecutar(ByVal sql As String) As Object
+        Using cnn As New SqlConnection(servidor.ConnectionString)
+            cnn.Open()
+            Return New SqlCommand(sql, cnn).ExecuteScalar()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub Reposicion_CadaSucursalRecibeLoQueLeFaltaUnaVez()
+        Ejecutar("INSERT INTO ORDENREPOSICIONDETSUCURSAL (CODREPOSICION, CODSUCURSAL, CODPRODUCTO, CANTPEDIDO, SALDO) VALUES (23, 231, 23001, 5, 3.5), (23, 232, 23001, 4, 0)")
+        Dim transferencias As New SentTransferencias.Transferencias
+        Dim codigo As Long
+        Sesion.Cerrar(Sub() codigo = transferencias.InsertarTransferenciaAutRep(1, 23, 245, Today.ToString("dd/MM/yyyy"), 1, "1", "1", 1, 1, transferencias.DsReposicionSucursales(23),
+                                                                                 "I23", "0", "REPOSICION", 0, 0))
+        Assert.Empty(Sesion.Mensajes)
+        Assert.Equal("231|3.50000|23", CStr(Ejecutar("SELECT CAST(T.SUCURSALDESTINO AS VARCHAR(9)) + '|' + CAST(D.CANTIDADTRANFERENCIA AS VARCHAR(20)) + '|' + CAST(T.CODREPOSICION AS VARCHAR(9)) " &
+                                                      "FROM TRANFERENCIA T INNER JOIN TRANSFERENCIASDETALLE D ON D.CODTRANSFERENCIA = T.CODTRANSFERENCIA WHERE T.CODTRANSFERENCIA = " & codigo)))
+        Assert.Equal(1, CInt(Ejecutar("SELECT COUNT(*) FROM TRANFERENCIA WHERE CODREPOSICION = 23")))
+        ' What was sent leaves the balance: the next pass finds nothing to send.
+        Assert.Equal(0, transferencias.DsReposicionSucursales(23).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Mesa_SeAbreGuardaSuPedidoYQuedaLibre()
+        Dim presupuesto As New SentPresupuesto.Presupuesto
+        Dim codigo As Long = presupuesto.GenerarPresupuestoParaMesa(1, 1, 1, 23001, 23)
+        Assert.Contains(New Funcion.Funcion().mesasAbiertas(1).Tables(0).Rows.Cast(Of DataRow), Function(f) CLng(f("CODIGO")) = 23001)
+        Dim lineas As New DataTable
+        For Each columna As String In {"CodProducto", "CodMoneda", "Cantidad", "Precioventabruto", "Precioventaneto", "Precioventalista", "CostoUltimo", "PorIva", "PorDesc", "Porcencomi", "ComandaNumero"}
+            lineas.Columns.Add(columna)
+        Next
+        lineas.Columns.Add("CodVenta", GetType(Long))
+        lineas.Columns.Add("LineaNumeroVenta", GetType(Long))
+        lineas.Rows.Add("23001", "1", "2,5", "1.100", "1.000", "1.000", "10", "10", "0", "0", "7", 0, 0)
+        ' Saved twice, as the screen saves on each close: the lines stand once, as typed (es-PY).
+        Assert.True(presupuesto.ActualizarPresupuestoGeneradoParaMesa(codigo, 1, 1, "0", "2500", "250", "0", 0, lineas, 0))
+        Assert.True(presupuesto.ActualizarPresupuestoGeneradoParaMesa(codigo, 1, 1, "0", "2500", "250", "0", 0, lineas, 0))
+        Dim detalle As DataRow = presupuesto.DsRecorrerDetalle(codigo).Rows.Cast(Of DataRow).Single()
+        Assert.Equal("2.5|1100|7", $"{CDec(detalle("CANTIDAD")):0.##}|{CDec(detalle("PRECIOVENTABRUTO")):0.##}|{detalle("COMANDANUMERO")}")
+        Assert.True(presupuesto.EliminarPresupuestoGeneradoParaMesa(codigo))
+        Assert.DoesNotContain(New Funcion.Funcion().mesasAbiertas(1).Tables(0).Rows.Cast(Of DataRow), Function(f) CLng(f("CODIGO")) = 23001)
+    End Sub
+
+End Class
