@@ -48,7 +48,7 @@ Partial Public Class Clientes
         Dim codigo As Integer = InsertarMostrador(numcliente, nombre, apellido, usugra, codempresa, codplancuenta, codzona, codcobrador, codvendedor, codtipocliente,
                                                   numcedula, ruc, direccion, telefono, email, celular, fax, web, limcredito, fechaingreso, porcentaje, observacion,
                                                   diasVencimiento, condicionVenta, Lista(codlista), Lista(codruta), Lista(codchofer), Lista(codrubro), mayorista,
-                                                  "", "0", "0", "0", "0", "0", "0", "0", email, 0)
+                                                  "0", "0", "0", "0", "0", "0", "0", "0", email, 0)
         If codigo > 0 Then Actualizar(codigo, "NUMEROCASA = @VALOR1, CODCIUDADDE = @VALOR2", If(nrocasa, ""), If(Val(ciudadSet) = 0, DBNull.Value, CObj(Val(ciudadSet))))
         Return codigo
     End Function
@@ -62,7 +62,7 @@ Partial Public Class Clientes
                                       ByVal codlista As Long, ByVal codruta As Long, ByVal codchofer As Long, ByVal codrubro As Long, ByVal mayorista As Short) As Integer
         Return Nacimiento(InsertarMostrador(numcliente, nombre, apellido, usugra, codempresa, codplancuenta, codzona, codcobrador, codvendedor, codtipocliente,
                                             numcedula, ruc, direccion, telefono, email, celular, fax, web, limcredito, fechaingreso, porcentaje, observacion,
-                                            diasVencimiento, condicionVenta, codlista, codruta, codchofer, codrubro, mayorista, "", "0", "0", "0", "0", "0", "0", "0", email, 0),
+                                            diasVencimiento, condicionVenta, codlista, codruta, codchofer, codrubro, mayorista, "0", "0", "0", "0", "0", "0", "0", "0", email, 0),
                           fechaNacimiento)
     End Function
 
@@ -75,7 +75,7 @@ Partial Public Class Clientes
                                       ByVal codlista As Long, ByVal codruta As Long, ByVal codchofer As Long, ByVal codrubro As Long, ByVal mayorista As Short, ByVal correo As String) As Integer
         Return Nacimiento(InsertarMostrador(numcliente, nombre, apellido, usugra, codempresa, codplancuenta, codzona, codcobrador, codvendedor, codtipocliente,
                                             numcedula, ruc, direccion, telefono, email, celular, fax, web, limcredito, fechaingreso, porcentaje, observacion,
-                                            diasVencimiento, condicionVenta, codlista, codruta, codchofer, codrubro, mayorista, "", "0", "0", "0", "0", "0", "0", "0", correo, 0),
+                                            diasVencimiento, condicionVenta, codlista, codruta, codchofer, codrubro, mayorista, "0", "0", "0", "0", "0", "0", "0", "0", correo, 0),
                           fechaNacimiento)
     End Function
 

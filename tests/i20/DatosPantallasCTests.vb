@@ -1,0 +1,78 @@
+Imports System.Data.SqlClient
+Imports Xunit
+
+''' <summary>
+''' The rules of the data parts that the screens of C are the first to call: the confirmation of a
+''' transfer by the branch that receives it (Confirmación de Transferencias), the counter's customer
+''' saved in the forms of ClienteMostrador2 and ClienteMostradorFE, and the monthly comparison kept by
+''' branch and year (Comparativo Anual Mensual).
+''' </summary>
+<CollectionDefinition("i20")>
+Public Class I20Collection
+    Implements ICollectionFixture(Of SqlServerFixture)
+End Class
+
+<Collection("i20")>
+Public Class DatosPantallasCTests
+
+    Private ReadOnly servidor As SqlServerFixture
+
+    Public Sub New(ByVal servidor As SqlServerFixture)
+        Me.servidor = servidor
+    End Sub
+
+    Private Function Valor(ByVal consulta As String) As Object
+        Using cnn As New SqlConnection(servidor.ConnectionString)
+            cnn.Open()
+            Return New SqlCommand(consulta, cnn).ExecuteScalar()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub LaSucursalDestinoConfirmaSusLineasYOtraNo()
+        Valor("INSERT INTO TRANFERENCIA (CODTRANSFERENCIA, CODEMPRESA, CODSUCURSAL, SUCURSALDESTINO, NUMTRANSFERENCIA) VALUES (2001, 1, 1, 2, 'T2001') " &
+              "INSERT INTO TRANSFERENCIASDETALLE (CODTRANSFERENCIA, CODPRODUCTO, CANTIDADTRANFERENCIA, LINEANUMERO) VALUES (2001, 9001, 5, 0), (2001, 9002, 1, 1)")
+        Dim datos As New SentTransferencias.Transferencias
+        Dim lineas As New DataTable
+        lineas.Columns.Add("CodProducto", GetType(Long))
+        lineas.Rows.Add(9001)
+        Assert.Contains(2001L, datos.DsRecorrerCodigo_SucursalDestino(1, 2, 1).Rows.Cast(Of DataRow).Select(Function(f) CLng(f(0))))
+        ' Another branch confirms nothing.
+        Assert.Equal(0L, datos.Insertar_Confirmacion(2001, lineas, 3))
+        Assert.Equal(2001L, datos.Insertar_Confirmacion(2001, lineas, 2))
+        Assert.Equal(1, CInt(Valor("SELECT COUNT(*) FROM TRANSFERENCIASDETALLE WHERE CODTRANSFERENCIA = 2001 AND CODUSUARIOCHECK IS NOT NULL")))
+        ' One line is still pending, so the transfer stays among the branch's pending ones until it is confirmed too.
+        Assert.Contains(2001L, datos.DsRecorrerCodigo_SucursalDestino(1, 2, 1).Rows.Cast(Of DataRow).Select(Function(f) CLng(f(0))))
+        lineas.Rows.Add(9002)
+        datos.Insertar_Confirmacion(2001, lineas, 2)
+        Assert.DoesNotContain(2001L, datos.DsRecorrerCodigo_SucursalDestino(1, 2, 1).Rows.Cast(Of DataRow).Select(Function(f) CLng(f(0))))
+    End Sub
+
+    <Fact>
+    Public Sub ElClienteDeMostradorGuardaSuNacimientoYSeModifica()
+        Using New Cultura("es-PY")
+            Dim datos As New SentClientes.Clientes
+            ' ClienteMostrador2's form: the birth date after the sale's condition.
+            Dim codigo As Integer = datos.InsertarMostrador("M2001", "", "MOSTRADOR", 1, 1, "0", 0, 0, 0, 0, "2001", "2001-1", "CALLE", "021", "", "", "m@x.py", "", 0,
+                                                            Today.ToShortDateString, 0, "", 0, "", "15/03/1990", 0, 0, 0, 0, 0)
+            Assert.True(codigo > 0)
+            Assert.Equal(New Date(1990, 3, 15), CDate(Valor("SELECT FECHANACIMIENTO FROM CLIENTES WHERE CODCLIENTE = " & codigo)))
+            ' ClienteMostradorFE's form changes the data and keeps the number.
+            Assert.True(datos.ModificarMostrador(codigo, "ANA", "MOSTRADOR", 1, 1, "0", 0, 0, 0, 0, "2001", "2001-1", "OTRA CALLE", "021", "", "", "m@x.py", "", "0",
+                                                 Today.ToShortDateString, "", "0", "", 0, "", 0, 0, 0, 0, 0))
+            Assert.Equal("OTRA CALLE|ANA|M2001", CStr(Valor("SELECT RTRIM(DIRECCION) + '|' + RTRIM(NOMBRE) + '|' + RTRIM(NUMCLIENTE) FROM CLIENTES WHERE CODCLIENTE = " & codigo)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ElComparativoSeModificaPorSucursalYAnio()
+        Dim datos As New SentComparativoVentas.ComparativoVentas
+        Dim meses() As String = {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12"}
+        Assert.True(datos.insertarcomparativo("1", "2031", meses(0), meses(1), meses(2), meses(3), meses(4), meses(5), meses(6), meses(7), meses(8), meses(9), meses(10), meses(11), 1, 1))
+        Assert.True(datos.ModificarComparativo("1", "2031", "100", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", 1, 1))
+        Assert.Equal(100D, CDec(Valor("SELECT ENERO FROM COMPARATIVOANUAL WHERE SUCURSAL = '1' AND ANIO = 2031")))
+        ' A year the branch has no row for is not changed, nor made.
+        Assert.False(datos.ModificarComparativo("1", "2032", "100", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", 1, 1))
+    End Sub
+
+End Class
