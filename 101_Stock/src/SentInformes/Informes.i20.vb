@@ -367,6 +367,21 @@ Partial Public Class Informes
             "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
     End Function
 
+    ''' <summary>
+    ''' The printout of a purchase reception (COMPRASRECEPCION): its header (branch, supplier, voucher,
+    ''' number, date, currency) and its lines with the quantity received, the cost and the prices.
+    ''' </summary>
+    Public Function ImpRecepcion(ByVal codRecepcion As Long) As DataSet
+        Return LlenarInforme("Recepcion", "SELECT RTRIM(R.NUMRECEPCION) AS NUMRECEPCION, CONVERT(VARCHAR(10), R.FECHARECEPCION, 103) AS FECHARECEPCION, " &
+            "S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(PR.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(PR.APELLIDO, '')) + ' ' + RTRIM(ISNULL(PR.NOMBRE, '')) AS PROVEEDOR, " &
+            "ISNULL(RTRIM(T.DESCOMPROBANTE), '') AS COMPROBANTE, ISNULL(RTRIM(M.DESMONEDA), '') AS MONEDA, RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, " &
+            "D.CANTIDAD, D.COSTOPRORRATEADO, D.CANTIDAD * D.COSTOPRORRATEADO AS TOTAL, D.PRECIOMAY, D.PRECIOMIN, ISNULL(RTRIM(D.OBSERVACION), '') AS OBSERVACION " &
+            "FROM COMPRASRECEPCION R INNER JOIN COMPRASRECEPCIONDETALLE D ON D.CODRECEPCION = R.CODRECEPCION INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = R.CODSUCURSAL INNER JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = R.CODPROVEEDOR " &
+            "LEFT JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = R.CODCOMPROBANTE LEFT JOIN MONEDA M ON M.CODMONEDA = R.CODMONEDA " &
+            "WHERE R.CODEMPRESA = @EMPRESA AND R.CODRECEPCION = @RECEPCION ORDER BY D.CODDETRECEPCION", "@RECEPCION", codRecepcion)
+    End Function
+
     ''' <summary>A date typed on a screen (dd/mm/yyyy) as a date for a parameter; DBNull when it is empty.</summary>
     Private Shared Function Fecha(ByVal texto As String) As Object
         Dim valor As Date
