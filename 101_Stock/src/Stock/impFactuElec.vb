@@ -1,5 +1,5 @@
 Namespace Stock
-''' <summary>The layout of the electronic invoice printed by ConversionFactElec (and VentasCaja, ImpresionPagos), as the other report classes of the screens.</summary>
+''' <summary>The layout of the electronic invoice (KuDE) that the sales and payment screens print and export, as the other report classes of the screens.</summary>
 Public Class impFactuElec
     Inherits CrystalDecisions.CrystalReports.Engine.ReportClass
 
