@@ -388,5 +388,21 @@ Partial Public Class Informes
         If Date.TryParse(If(texto, "").Trim, valor) Then Return valor
         Return DBNull.Value
     End Function
+    ''' <summary>
+    ''' The labels of a purchase (Compras' Etiquetas): its lines as the label screens' lines (Lin,
+    ''' Codigo, Descripcion, Cantidad, CodProducto, Precio, the product's lowest sale price of the
+    ''' branch), a label a unit bought, with the branch's name where the label screens put the phone.
+    ''' </summary>
+    Public Function ImpEtiquetasCompras(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long,
+                                        ByVal decimales As Integer, ByVal desSucursal As String, ByVal codCompra As Long) As DataSet
+        Dim lineas As DataTable = LlenarInforme("Lineas", "SELECT D.LINEANUMERO AS Lin, RTRIM(P.CODIGOBARRA) AS Codigo, RTRIM(P.DESPRODUCTO) AS Descripcion, " &
+            "CONVERT(VARCHAR(20), D.CANTIDADCOMPRA) AS Cantidad, P.CODPRODUCTO AS CodProducto, " &
+            "CONVERT(VARCHAR(30), ROUND(ISNULL((SELECT MIN(PR.PRECIOVENTA) FROM PRECIO PR WHERE PR.CODPRODUCTO = P.CODPRODUCTO AND PR.CODSUCURSAL = @SUCURSAL), 0), @DECIMALES)) AS Precio " &
+            "FROM COMPRASDETALLE D INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE D.CODCOMPRA = @CODIGO ORDER BY D.LINEANUMERO",
+            "@SUCURSAL", codSucursal, "@DECIMALES", decimales, "@CODIGO", codCompra).Tables(0)
+        lineas.Columns.Remove("EMPRESA")
+        Return Etiquetas("Etiqueta", lineas, desSucursal)
+    End Function
+
 End Class
 End Namespace
