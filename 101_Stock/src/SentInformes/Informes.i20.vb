@@ -227,14 +227,14 @@ Partial Public Class Informes
     End Function
 
     ''' <summary>
-    ''' Comisión de Tarjetas de Crédito: the card payments settled (PT, PAGOCAJATARJETAS; its branch S,
+    ''' Comisión de Tarjetas de Crédito: the card payments settled (PT, PAGOCAJATARJETAS; its branch S, the processor CL,
     ''' condiciones on their dates) with the commission, its VAT and the withholding, one a payment with
     ''' detalle, else summed by branch and month.
     ''' </summary>
     Public Function InfComisionTarjeta(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
                                        ByVal condiciones As String, ByVal detalle As Boolean) As DataSet
         Dim importes As String = "PT.IMPORTETOTAL, PT.IMPORTECOMISION, PT.IVACOMISION, PT.IMPORTERENTA, PT.IVARENTA"
-        Dim desde As String = "FROM PAGOCAJATARJETAS PT INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PT.CODSUCURSAL WHERE PT.CODEMPRESA = @EMPRESA " & condiciones
+        Dim desde As String = "FROM PAGOCAJATARJETAS PT INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PT.CODSUCURSAL LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = PT.CODCLIENTE WHERE PT.CODEMPRESA = @EMPRESA " & condiciones
         Dim consulta As String = If(detalle,
             "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, CONVERT(VARCHAR(10), PT.FECHAPAGO, 103) AS FECHAPAGO, RTRIM(ISNULL(PT.NUMCUENTA, '')) AS NUMCUENTA, " & importes & " " & desde &
             " ORDER BY S.NUMSUCURSAL, PT.FECHAPAGO",

@@ -204,7 +204,7 @@ Partial Public Class ProcesarLoteFactura
     Private Sub ProcesarRegistros()
         Dim textoMensaje As String
         Dim th As Threading.Tasks.Task
-        Dim oVta As New Ventas
+        Dim oVta As New SentVentas.Ventas
         Dim tabla As DataTable
         tabla = oVta.VentasElectronicasPorPeriodo(condicion, EmpCodigo)
         If MsgBox("Se procesaran " & tabla.Rows.Count & " comprobantes, desea continuar?", vbYesNo + vbInformation, "Facturacion Electronica") = vbYes Then

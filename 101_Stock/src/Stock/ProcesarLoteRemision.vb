@@ -218,7 +218,7 @@ Partial Public Class ProcesarLoteRemision
     Private Sub ProcesarRegistros()
 
         Dim dt As DataTable
-        Dim sventas As New Ventas
+        Dim sventas As New SentVentas.Ventas
         ' condicion starts with "AND", so it can only be appended after an existing predicate.
         dt = sventas.VentasElectronicasPorPeriodo(condicion, EmpCodigo)
 

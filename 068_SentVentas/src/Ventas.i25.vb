@@ -1,0 +1,21 @@
+''' <summary>What the batch screens of electronic documents call of the sales (issue 25).</summary>
+Partial Public Class Ventas
+
+    ''' <summary>
+    ''' The company's sales of condicion (on V and the voucher type's NUMTIPOCOMPRO), the last first,
+    ''' with the remission note (CODREMISION) or the delivery (CODENTREGA) of each where it has one: the
+    ''' batch of invoices or remission notes that the batch screens send.
+    ''' </summary>
+    Public Function VentasElectronicasPorPeriodo(ByVal condicion As String, ByVal codigo_empresa As Long) As DataTable
+        Return Leer("SELECT V.CODVENTA, RTRIM(V.NUMVENTA) AS NUMVENTA, R.CODREMISION, VE.CODENTREGA FROM VENTAS V " &
+                    "INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE LEFT JOIN REMISION R ON R.CODVENTA = V.CODVENTA " &
+                    "LEFT JOIN VENTASENTREGAS VE ON VE.CODVENTA = V.CODVENTA WHERE V.CODEMPRESA = @EMPRESA " & condicion & " ORDER BY V.CODVENTA DESC",
+                    "@EMPRESA", codigo_empresa).Tables(0)
+    End Function
+
+    ''' <summary>The company's debit notes of condicion: sales of a debit note's voucher type, as VentasElectronicasPorPeriodo gives them.</summary>
+    Public Function NotaDebitoElectronicasPorPeriodo(ByVal condicion As String, ByVal codigo_empresa As Long) As DataTable
+        Return VentasElectronicasPorPeriodo(condicion, codigo_empresa)
+    End Function
+
+End Class

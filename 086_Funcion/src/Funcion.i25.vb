@@ -1,0 +1,96 @@
+Imports System.Data.SqlClient
+
+Partial Public Class Funcion
+
+    ''' <summary>
+    ''' Proceso de Generación de Egresos en Caja: each purchase of voucher type CAJCH that no outflow
+    ''' pays yet becomes an outflow of its total, currency, rates and date in the petty cash (the
+    ''' register numbered 10 of its company). Returns what was done, as the screen shows it.
+    ''' </summary>
+    Public Function GenerarEgresos() As String
+        Dim compras As DataTable = Tabla_Parametros("SELECT C.CODCOMPRA, RTRIM(C.NUMCOMPRA) AS NUMCOMPRA, ISNULL(C.TOTALCOMPRA, 0) AS TOTALCOMPRA, C.CODMONEDA, " &
+            "ISNULL(C.COTIZACION1, 1) AS COTIZACION1, ISNULL(C.COTIZACION2, 1) AS COTIZACION2, C.FECHACOMPRA, C.CODEMPRESA, K.NUMCAJA " &
+            "FROM COMPRAS C INNER JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = C.CODCOMPROBANTE INNER JOIN CAJA K ON K.CODEMPRESA = C.CODEMPRESA AND RTRIM(K.NUMEROCAJA) = '10' " &
+            "WHERE RTRIM(T.NUMTIPOCOMPRO) = 'CAJCH' AND NOT EXISTS (SELECT 1 FROM CAJAEGRESOS E WHERE E.CODCOMPRA = C.CODCOMPRA) ORDER BY C.CODCOMPRA")
+        If compras.Rows.Count = 0 Then Return "No hay compras CAJCH sin egreso en la Caja Chica (10)"
+        Dim hecho As Boolean = EnTransaccion(Function(comando)
+                                                 For Each compra As DataRow In compras.Rows
+                                                     comando.CommandText = "INSERT INTO CAJAEGRESOS (CODEGRESO, NUMCAJA, CODCOMPRA, IMPORTE, CODMONEDA, COTIZACION1, COTIZACION2, " &
+                                                         "FECHAMOVIMIENTO, OBSERVACION, CODEMPRESA, FECGRA) SELECT ISNULL(MAX(CODEGRESO), 0) + 1, @NUMCAJA, @CODCOMPRA, @TOTALCOMPRA, @CODMONEDA, " &
+                                                         "@COTIZACION1, @COTIZACION2, @FECHACOMPRA, @OBSERVACION, @CODEMPRESA, GETDATE() FROM CAJAEGRESOS"
+                                                     comando.Parameters.Clear()
+                                                     For Each campo In {"NUMCAJA", "CODCOMPRA", "TOTALCOMPRA", "CODMONEDA", "COTIZACION1", "COTIZACION2", "FECHACOMPRA", "CODEMPRESA"}
+                                                         comando.Parameters.AddWithValue("@" & campo, compra(campo))
+                                                     Next
+                                                     comando.Parameters.AddWithValue("@OBSERVACION", "COMPRA CAJCH " & compra("NUMCOMPRA").ToString)
+                                                     comando.ExecuteNonQuery()
+                                                 Next
+                                                 Return True
+                                             End Function)
+        Return If(hecho, "Se generaron " & compras.Rows.Count & " egresos en la Caja Chica (10)", "No se pudieron generar los egresos")
+    End Function
+
+    ''' <summary>
+    ''' Proceso de Nivelación de Stock: the quantities of the lines of the purchases of voucher type PRO
+    ''' (finished products) come off the stock of the raw materials' depot, the branch numbered 11 of
+    ''' the purchase's company. Returns what was done, as the screen shows it.
+    ''' </summary>
+    Public Function NivelarStock() As String
+        Dim lineas As DataTable = Tabla_Parametros("SELECT D.CODPRODUCTO, SUM(D.CANTIDADCOMPRA) AS CANTIDAD, S.CODSUCURSAL FROM COMPRAS C " &
+            "INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA INNER JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = C.CODCOMPROBANTE " &
+            "INNER JOIN SUCURSAL S ON S.CODEMPRESA = C.CODEMPRESA AND RTRIM(S.NUMSUCURSAL) = '11' WHERE RTRIM(T.NUMTIPOCOMPRO) = 'PRO' " &
+            "GROUP BY D.CODPRODUCTO, S.CODSUCURSAL")
+        If lineas.Rows.Count = 0 Then Return "No hay compras PRO para descontar del Deposito 11"
+        Dim hecho As Boolean = EnTransaccion(Function(comando)
+                                                 comando.CommandText = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = ISNULL(CANTIDAD, 0) - @CANTIDAD WHERE CODPRODUCTO = @PRODUCTO AND CODSUCURSAL = @SUCURSAL"
+                                                 For Each linea As DataRow In lineas.Rows
+                                                     comando.Parameters.Clear()
+                                                     comando.Parameters.AddWithValue("@CANTIDAD", linea("CANTIDAD"))
+                                                     comando.Parameters.AddWithValue("@PRODUCTO", linea("CODPRODUCTO"))
+                                                     comando.Parameters.AddWithValue("@SUCURSAL", linea("CODSUCURSAL"))
+                                                     comando.ExecuteNonQuery()
+                                                 Next
+                                                 Return True
+                                             End Function)
+        Return If(hecho, "Se descontaron " & lineas.Rows.Count & " productos del Deposito 11", "No se pudo nivelar el stock")
+    End Function
+
+    ''' <summary>
+    ''' The label of a product (its code): barcode, description, colour, size, its currency's symbol and
+    ''' VAT code, as table "Table".
+    ''' </summary>
+    Public Function DsDescripcionProducto(ByVal codProducto As Long, ByVal codEmpresa As Long) As DataSet
+        Return Lista("SELECT P.CODPRODUCTO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, ISNULL(RTRIM(C.DESCOLOR), '') AS DESCOLOR, " &
+                     "ISNULL(RTRIM(T.DESTALLE), '') AS DESTALLE, ISNULL(RTRIM(M.SIMBOLO), '') AS SIMBOLO, P.CODIVA FROM PRODUCTOS P " &
+                     "LEFT JOIN COLOR C ON C.NUMCOLOR = P.NUMCOLOR LEFT JOIN TALLE T ON T.NUMTALLE = P.NUMTALLE LEFT JOIN MONEDA M ON M.CODMONEDA = P.CODMONEDA " &
+                     "WHERE P.CODPRODUCTO = @PRODUCTO AND P.CODEMPRESA = @EMPRESA", "@PRODUCTO", codProducto, "@EMPRESA", codEmpresa)
+    End Function
+
+    ''' <summary>The product's sale price (PRECIOVENTA) for the branch, customer type, currency and priority, as table "Table".</summary>
+    Public Function DsPrecioProducto(ByVal codProducto As Long, ByVal codEmpresa As Long, ByVal codSucursal As Long, ByVal codTipoCliente As Object,
+                                     ByVal codMoneda As Long, ByVal codPrioridad As Long) As DataSet
+        Return Lista("SELECT PRECIOVENTA FROM PRECIO WHERE CODPRODUCTO = @PRODUCTO AND CODEMPRESA = @EMPRESA AND CODSUCURSAL = @SUCURSAL " &
+                     "AND CODTIPOCLIENTE = @TIPOCLIENTE AND CODMONEDA = @MONEDA AND CODPRIORIDAD = @PRIORIDAD", "@PRODUCTO", codProducto, "@EMPRESA", codEmpresa,
+                     "@SUCURSAL", codSucursal, "@TIPOCLIENTE", Val(codTipoCliente & ""), "@MONEDA", codMoneda, "@PRIORIDAD", codPrioridad)
+    End Function
+
+    ''' <summary>The card processors (PROCESADORATARJETA) for a list: CODIGO and NOMBRE, after a blank 0.</summary>
+    Public Function GetTipoProcesadora() As DataTable
+        Return Tabla_Parametros("SELECT 0 AS CODIGO, '' AS NOMBRE UNION ALL SELECT CODPROCESADORA, RTRIM(DESPROCESADORA) FROM PROCESADORATARJETA ORDER BY CODIGO")
+    End Function
+
+    ''' <summary>
+    ''' The card brands that the electronic documents name (the authority's codes) for a list: CODIGO
+    ''' and NOMBRE, after a blank 0.
+    ''' </summary>
+    Public Function GetTipoTarjetaDE() As DataTable
+        Dim tipos As New DataTable
+        tipos.Columns.Add("CODIGO", GetType(Integer))
+        tipos.Columns.Add("NOMBRE", GetType(String))
+        For Each tipo As String In {"0|", "1|Visa", "2|Mastercard", "3|American Express", "4|Maestro", "5|Panal", "6|Cabal", "99|Otro"}
+            tipos.Rows.Add(CInt(tipo.Split("|"c)(0)), tipo.Split("|"c)(1))
+        Next
+        Return tipos
+    End Function
+
+End Class
