@@ -93,4 +93,40 @@ Partial Public Class Funcion
         Return tipos
     End Function
 
+    ''' <summary>How many rows there are in desde (a table and its WHERE, as the callers write it).</summary>
+    Public Function Cantidad_De_Registros(ByVal desde As String) As Integer
+        Return CInt(Tabla_Parametros("SELECT COUNT(*) FROM " & desde).Rows(0)(0))
+    End Function
+
+    ''' <summary>
+    ''' The campo of the first row of tabla whose condicion (ending in a value) falls BETWEEN rango
+    ''' (two columns joined by AND); 0 when none does.
+    ''' </summary>
+    Public Function Validar_Tabla_Con_Rangos(ByVal campo As String, ByVal tabla As String, ByVal condicion As String, ByVal rango As String) As Object
+        Dim filas As DataTable = Tabla_Parametros("SELECT TOP 1 " & campo & " FROM " & tabla & " WHERE " & condicion & " BETWEEN " & rango)
+        Return If(filas.Rows.Count = 0 OrElse IsDBNull(filas.Rows(0)(0)), CObj(0), filas.Rows(0)(0))
+    End Function
+
+    ''' <summary>
+    ''' What was already given of the bonus product codProductoRef for the promotion of codProducto in
+    ''' the branch's orders dated between the promotion's dates: the quantity of its order lines that
+    ''' name that promotion.
+    ''' </summary>
+    Public Function TraeTotalBonificado(ByVal codProductoRef As Object, ByVal codSucursal As Object, ByVal codEmpresa As Long, ByVal desde As Object, ByVal hasta As Object,
+                                        ByVal codProducto As Object) As Decimal
+        Dim filas As DataTable = Tabla_Parametros("SELECT ISNULL(SUM(D.CANTIDADPEDIDO), 0) FROM PEDIDODETALLE D INNER JOIN PEDIDO P ON P.CODPEDIDO = D.CODPEDIDO " &
+            "WHERE D.CODPRODUCTO = @BONIFICADO AND D.CODPRODUCTOPROMOCION = @PRODUCTO AND P.CODSUCURSAL = @SUCURSAL AND P.CODEMPRESA = @EMPRESA " &
+            "AND P.FECHAPEDIDO >= @DESDE AND P.FECHAPEDIDO < DATEADD(DAY, 1, @HASTA)", "@BONIFICADO", Val(codProductoRef & ""), "@PRODUCTO", Val(codProducto & ""),
+            "@SUCURSAL", Val(codSucursal & ""), "@EMPRESA", codEmpresa, "@DESDE", CDate(desde), "@HASTA", CDate(hasta))
+        Return CDec(filas.Rows(0)(0))
+    End Function
+
+    ''' <summary>
+    ''' The cost of producing cantidad (dot decimals) of the product, at its average cost, as the
+    ''' screens write amounts (the session's culture); cantidadOrden is what its order asked.
+    ''' </summary>
+    Public Function Obtener_Costo_Total(ByVal codProducto As Long, ByVal cantidad As String, ByVal cantidadOrden As String) As String
+        Return (TraeCostoPPSinIva(codProducto) * CDec(Val(cantidad))).ToString()
+    End Function
+
 End Class

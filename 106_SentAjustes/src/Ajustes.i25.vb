@@ -34,4 +34,28 @@ Partial Public Class Ajustes
                                      End Function)
     End Function
 
+    ''' <summary>
+    ''' Pedido de Transferencia's change: the adjustment as Modificar changes it, and its stock state
+    ''' (ESTADOSTOCK, 1 when the screen's Cambia estado is checked).
+    ''' </summary>
+    Public Function ModificarEstado(ByVal codAjuste As Long, ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Long,
+                                    ByVal codComprobante As Long, ByVal numero As String, ByVal fecha As String, ByVal cotizacion1 As String, ByVal cotizacion2 As String,
+                                    ByVal codConcepto As Long, ByVal tipoAjuste As Integer, ByVal totalCosto As String, ByVal detalles As DataTable, ByVal estadoStock As Integer) As Boolean
+        If Not Modificar(codAjuste, codMoneda, codUsuario, codEmpresa, codSucursal, codComprobante, numero, fecha, cotizacion1, cotizacion2, codConcepto, tipoAjuste, totalCosto, detalles) Then Return False
+        funcion.EjecutarConParametros("UPDATE AJUSTE SET ESTADOSTOCK = @ESTADO WHERE CODAJUSTE = @AJUSTE", "@ESTADO", estadoStock, "@AJUSTE", codAjuste)
+        Return True
+    End Function
+
+    ''' <summary>The stock of the product's roll (NROROLLO) in the branch; 0 when the branch holds none of it.</summary>
+    Public Function ProductoSucursal22(ByVal codProducto As Object, ByVal codSucursal As Object, ByVal nroRollo As String) As Decimal
+        Dim filas As DataTable = funcion.Tabla_Parametros("SELECT ISNULL(SUM(CANTIDAD), 0) FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = @PRODUCTO AND CODSUCURSAL = @SUCURSAL AND NROROLLO = @ROLLO",
+                                                          "@PRODUCTO", Val(codProducto & ""), "@SUCURSAL", Val(codSucursal & ""), "@ROLLO", Val(nroRollo & ""))
+        Return CDec(filas.Rows(0)(0))
+    End Function
+
+    ''' <summary>The stock of the product's roll in the branch, as ProductoSucursal22 reads it.</summary>
+    Public Function ProductoSucursal11(ByVal codProducto As Object, ByVal codSucursal As Object, ByVal nroRollo As String) As Decimal
+        Return ProductoSucursal22(codProducto, codSucursal, nroRollo)
+    End Function
+
 End Class

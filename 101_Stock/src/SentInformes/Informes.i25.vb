@@ -157,5 +157,110 @@ Partial Public Class Informes
         Return ds
     End Function
 
+    ''' <summary>Planilla de Acopio: the products of the collection's orders that the stock did not cover, with what each order asked and what was pending.</summary>
+    Public Function ImpNoCubiertos(ByVal codAcopio As Object) As DataSet
+        Return LlenarInforme("NoCubiertos", "SELECT RTRIM(A.NUMACOPIO) AS NUMACOPIO, CONVERT(VARCHAR(10), A.FECHAACOPIO, 103) AS FECHAACOPIO, RTRIM(PE.NUMPEDIDO) AS NUMPEDIDO, " &
+            "RTRIM(ISNULL(C.APELLIDO, '')) + ' ' + RTRIM(ISNULL(C.NOMBRE, '')) AS CLIENTE, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, " &
+            "N.CANTIDADSOLICITADA, N.CANTIDADSISTEMA, N.CANTIDADATENDIDA, N.CANTIDADPENDIENTE, RTRIM(ISNULL(N.OBSERVACION, '')) AS OBSERVACION " &
+            "FROM ACOPIONOCUBIERTO N INNER JOIN ACOPIO A ON A.CODACOPIO = N.CODACOPIO INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = N.CODPRODUCTO " &
+            "LEFT JOIN PEDIDO PE ON PE.CODPEDIDO = N.CODPEDIDO LEFT JOIN CLIENTES C ON C.CODCLIENTE = PE.CODCLIENTE WHERE N.CODACOPIO = @ACOPIO ORDER BY NUMPEDIDO, CODIGOBARRA",
+            "@ACOPIO", Val(codAcopio & ""))
+    End Function
+
+    ''' <summary>
+    ''' The products of the sales that the authority rejected (their VENTASDE state), by customer and
+    ''' product (condiciones on V, C and P); the ranges typed are the report's header.
+    ''' </summary>
+    Public Function infProductosDeVentasRechazadasPorClientes(ByVal condiciones As String, ByVal clienteDesde As String, ByVal clienteHasta As String, ByVal productoDesde As String,
+                                                              ByVal productoHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String) As DataSet
+        Return Rechazados("VentasRechazadas", True, "VENTAS", "VENTASDETALLE", "CODVENTA", "D.CANTIDADVENTA", "D.PRECIOVENTABRUTO", condiciones,
+                          clienteDesde, clienteHasta, productoDesde, productoHasta, fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>The sales that the authority rejected, one a document (condiciones on V, C and P).</summary>
+    Public Function infListaComprobantesVentasRechazadas(ByVal condiciones As String, ByVal clienteDesde As String, ByVal clienteHasta As String, ByVal productoDesde As String,
+                                                         ByVal productoHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String) As DataSet
+        Return Rechazados("VentasRechazadas", False, "VENTAS", "VENTASDETALLE", "CODVENTA", "D.CANTIDADVENTA", "D.PRECIOVENTABRUTO", condiciones,
+                          clienteDesde, clienteHasta, productoDesde, productoHasta, fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>The products of the returns that the authority rejected (their DEVOLUCIONDE state), by customer and product.</summary>
+    Public Function infDevolucionesRechazadasSumaProductosPorCliente(ByVal condiciones As String, ByVal clienteDesde As String, ByVal clienteHasta As String, ByVal productoDesde As String,
+                                                                     ByVal productoHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String) As DataSet
+        Return Rechazados("DevolucionesRechazadas", True, "DEVOLUCION", "DEVOLUCIONDETALLE", "CODDEVOLUCION", "D.CANTIDADDEVUELTA", "D.PRECIOBRUTO", condiciones,
+                          clienteDesde, clienteHasta, productoDesde, productoHasta, fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>The returns that the authority rejected, one a document.</summary>
+    Public Function infListaComprobantesDevolucionesRechazadas(ByVal condiciones As String, ByVal clienteDesde As String, ByVal clienteHasta As String, ByVal productoDesde As String,
+                                                               ByVal productoHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String) As DataSet
+        Return Rechazados("DevolucionesRechazadas", False, "DEVOLUCION", "DEVOLUCIONDETALLE", "CODDEVOLUCION", "D.CANTIDADDEVUELTA", "D.PRECIOBRUTO", condiciones,
+                          clienteDesde, clienteHasta, productoDesde, productoHasta, fechaDesde, fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' The documents of tabla (alias V, its lines D, customer C, products P) whose answer table
+    ''' (tabla & "DE") holds a rejection: summed by customer and product with productos, else one a
+    ''' document with its number, date and total.
+    ''' </summary>
+    Private Function Rechazados(ByVal nombre As String, ByVal productos As Boolean, ByVal tabla As String, ByVal lineas As String, ByVal codigo As String,
+                                ByVal cantidad As String, ByVal precio As String, ByVal condiciones As String, ByVal clienteDesde As String, ByVal clienteHasta As String,
+                                ByVal productoDesde As String, ByVal productoHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String) As DataSet
+        Dim numero As String = If(tabla = "VENTAS", "V.NUMVENTA", "V.NUMDEVOLUCION"), fecha As String = If(tabla = "VENTAS", "V.FECHAVENTA", "V.FECHADEVOLUCION")
+        Dim cliente As String = "RTRIM(C.NUMCLIENTE) AS NUMCLIENTE, RTRIM(ISNULL(C.APELLIDO, '')) + ' ' + RTRIM(ISNULL(C.NOMBRE, '')) AS CLIENTE, "
+        Dim desde As String = "FROM " & tabla & " V INNER JOIN " & tabla & "DE R ON R." & codigo & " = V." & codigo & " INNER JOIN " & lineas & " D ON D." & codigo & " = V." & codigo & " " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO INNER JOIN CLIENTES C ON C.CODCLIENTE = V.CODCLIENTE " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(R.ESTADOSET, '') LIKE 'Rechazado%' " & condiciones
+        Return LlenarInforme(nombre, If(productos,
+            "SELECT " & cliente & "RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, SUM(" & cantidad & ") AS CANTIDAD, SUM(" & cantidad & " * " & precio & ") AS TOTAL " &
+            desde & " GROUP BY C.NUMCLIENTE, C.APELLIDO, C.NOMBRE, P.CODIGOBARRA, P.DESPRODUCTO ORDER BY NUMCLIENTE, CODIGOBARRA",
+            "SELECT " & cliente & "RTRIM(" & numero & ") AS NUMERO, CONVERT(VARCHAR(10), " & fecha & ", 103) AS FECHA, RTRIM(ISNULL(MAX(R.MENSAJESET), '')) AS MENSAJE, " &
+            "SUM(" & cantidad & " * " & precio & ") AS TOTAL " & desde & " GROUP BY C.NUMCLIENTE, C.APELLIDO, C.NOMBRE, " & numero & ", " & fecha & " ORDER BY NUMCLIENTE, NUMERO"),
+            "DESDECLIENTE", clienteDesde, "HASTACLIENTE", clienteHasta, "DESDEPRODUCTO", productoDesde, "HASTAPRODUCTO", productoHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>The product categories (CATEGORIAPRODUCTO), by number (tipo 1) or description.</summary>
+    Public Function infCategoria(ByVal tipo As Integer, ByVal titulo As String) As DataSet
+        Return ListadoTabla("CATEGORIAPRODUCTO", "CATEGORIA", Orden(tipo, "CATEGORIA"), titulo)
+    End Function
+
+    ''' <summary>A replenishment order (its ESTADISTICO code) as Pedido de Reposición prints it: its number, date and supplier, and its lines.</summary>
+    Public Function infPedidoReposicion(ByVal codigo As Object, ByVal numero As String, ByVal fecha As String, ByVal proveedor As String) As DataSet
+        Dim cabecera As New DataTable
+        For Each columna As String In {"NUMERO", "FECHA", "PROVEEDOR"}
+            cabecera.Columns.Add(columna, GetType(String))
+        Next
+        cabecera.Rows.Add(numero, fecha, proveedor)
+        Return Hoja(cabecera, New SentEstadistico.SentEstadistico().DsRecorrerDetalleEstadistico(CLng(Val(codigo & ""))))
+    End Function
+
+    ''' <summary>A finished products' entry (PRODUCCIONINGRESOPRODUCTO) as it was saved: its header and its lines.</summary>
+    Public Function ImpIngresoProducto(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codigo As Object, ByVal decimales As Integer) As DataSet
+        Dim ingreso As New SentIngresoPTerminado.IngresoPTerminado
+        Dim lineas As New DataTable
+        Using lector As SqlDataReader = ingreso.CargarDetalle(CLng(Val(codigo & "")))
+            If lector IsNot Nothing Then lineas.Load(lector)
+        End Using
+        Return Hoja(ingreso.DsRecorrerDescripcion(CLng(Val(codigo & ""))), lineas)
+    End Function
+
+    ''' <summary>
+    ''' A finished products' entry as its screen holds it, before or after it is saved: the header's
+    ''' texts (branch, voucher, number, currency, supplier, date, totals) and its lines.
+    ''' </summary>
+    Public Function infConsultaPT(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Object, ByVal desSucursal As String,
+                                  ByVal comprobante As String, ByVal numero As String, ByVal codMoneda As Object, ByVal desMoneda As String, ByVal tipo As Integer,
+                                  ByVal lineas As DataTable, ByVal numProveedor As String, ByVal proveedor As String, ByVal fecha As String, ByVal desComprobante As String,
+                                  ByVal observacion As String, ByVal numMoneda As String, ByVal total1 As String, ByVal total2 As String) As DataSet
+        Dim cabecera As New DataTable
+        Dim campos = {"SUCURSAL", desSucursal, "COMPROBANTE", comprobante, "DESCOMPROBANTE", desComprobante, "NUMERO", numero, "MONEDA", numMoneda, "DESMONEDA", desMoneda,
+                      "NUMPROVEEDOR", numProveedor, "PROVEEDOR", proveedor, "FECHA", fecha, "OBSERVACION", observacion, "TOTAL1", total1, "TOTAL2", total2}
+        For i As Integer = 0 To campos.Length - 2 Step 2
+            cabecera.Columns.Add(campos(i), GetType(String))
+        Next
+        cabecera.Rows.Add(Enumerable.Range(0, campos.Length \ 2).Select(Function(i) CObj(If(campos(2 * i + 1), ""))).ToArray)
+        Return Hoja(cabecera, lineas)
+    End Function
+
 End Class
 End Namespace

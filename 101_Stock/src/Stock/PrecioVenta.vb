@@ -345,7 +345,7 @@ Partial Public Class PrecioVenta
             ' looked up next from TextBox12.Text.
             ds = sentFuncion.Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", Principal.EmpCodigo, "PRIORIDAD")
             TextBox12.DataBindings.Add(New Binding("Text", ds, "Table.CODIVA"))
-            dsiva = sentiva.DsRecorrerDescripcion(Val(TextBox12.Text), Principal.EmpCodigo)
+            dsiva = sentiva.DsRecorrerDescripcion2(Val(TextBox12.Text), Principal.EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", dsiva, "Table.PORCENTAJEIVA"))
             ' Clearing the binding leaves the last bound value in Text, so the percentage stays as
             ' a plain value.
