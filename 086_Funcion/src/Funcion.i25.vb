@@ -129,4 +129,18 @@ Partial Public Class Funcion
         Return (TraeCostoPPSinIva(codProducto) * CDec(Val(cantidad))).ToString()
     End Function
 
+    ''' <summary>
+    ''' The stamps (PROVEEDORTIMBRADO) of the company's supplier, the last one last: the supplier's
+    ''' number and name (APELLIDO), the stamp, its point of issue, its range of numbers, its dates as
+    ''' dd/mm/yyyy and whether it is in force (ESTADOTIMBRADO SI or NO), as table "Resultado".
+    ''' </summary>
+    Public Function TimbradosProveedor(ByVal codEmpresa As Long, ByVal codProveedor As Long) As DataTable
+        Dim timbrados As DataTable = Tabla_Parametros("SELECT T.CODPROVEEDOR, RTRIM(P.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, '')) AS APELLIDO, " &
+            "RTRIM(T.NUMTIMBRADO) AS NUMTIMBRADO, RTRIM(T.PUNTOEXPEDICION) AS PUNTOEXPEDICION, T.DESDENUMERO, T.HASTANUMERO, CONVERT(VARCHAR(10), T.FECHAINICIOVALIDEZ, 103) AS FECHAINICIOVALIDEZ, " &
+            "CONVERT(VARCHAR(10), T.FECHAVALIDEZ, 103) AS FECHAVALIDEZ, RTRIM(ISNULL(T.ESTADOTIMBRADO, 'NO')) AS ESTADOTIMBRADO FROM PROVEEDORTIMBRADO T INNER JOIN PROVEEDOR P ON P.CODPROVEEDOR = T.CODPROVEEDOR " &
+            "WHERE T.CODEMPRESA = @EMPRESA AND T.CODPROVEEDOR = @PROVEEDOR ORDER BY T.FECHAINICIOVALIDEZ, T.NUMTIMBRADO", "@EMPRESA", codEmpresa, "@PROVEEDOR", codProveedor)
+        timbrados.TableName = "Resultado"
+        Return timbrados
+    End Function
+
 End Class

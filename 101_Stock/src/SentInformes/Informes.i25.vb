@@ -262,5 +262,17 @@ Partial Public Class Informes
         Return Hoja(cabecera, lineas)
     End Function
 
+    ''' <summary>A transaction between cost centres as it was saved: its header (centres, voucher, currency) and its lines.</summary>
+    Public Function ImpTransaccion(ByVal codigo As Long) As DataSet
+        Dim datos As New SentTransferencias.Transferencias
+        Return Hoja(datos.DsRecorrerDescripciontTransaccion(codigo), datos.DsRecorrerDetalleTransaccion(codigo))
+    End Function
+
+    ''' <summary>ImpTransferencia of a transfer printed without the remission's transport data.</summary>
+    Public Function ImpTransferencia(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal desSucursal As String,
+                                     ByVal codTransferencia As Long) As DataSet
+        Return ImpTransferencia(esquema, codEmpresa, desEmpresa, codSucursal, desSucursal, codTransferencia, "", "", "", "", "", "", "", "", "", "", "")
+    End Function
+
 End Class
 End Namespace
