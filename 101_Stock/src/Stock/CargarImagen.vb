@@ -4,7 +4,7 @@ Imports System.Drawing
 Namespace Stock
 Partial Public Class CargarImagen
 
-    Dim SentCompra As New SentCompras.Compras
+    Dim SentCompra As New SentPresupuesto2.Presupuesto
 
     ' Este datatable se utiliza para poder almacenar todas las imagenes del directorio de manera temporal
     ' y al ppalinsertarlas en la base de datos
