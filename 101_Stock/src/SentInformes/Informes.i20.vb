@@ -227,14 +227,14 @@ Partial Public Class Informes
     End Function
 
     ''' <summary>
-    ''' Comisión de Tarjetas de Crédito: the card payments settled (PT, PAGOCAJATARJETAS; its branch S,
+    ''' Comisión de Tarjetas de Crédito: the card payments settled (PT, PAGOCAJATARJETAS; its branch S, the processor CL,
     ''' condiciones on their dates) with the commission, its VAT and the withholding, one a payment with
     ''' detalle, else summed by branch and month.
     ''' </summary>
     Public Function InfComisionTarjeta(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
                                        ByVal condiciones As String, ByVal detalle As Boolean) As DataSet
         Dim importes As String = "PT.IMPORTETOTAL, PT.IMPORTECOMISION, PT.IVACOMISION, PT.IMPORTERENTA, PT.IVARENTA"
-        Dim desde As String = "FROM PAGOCAJATARJETAS PT INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PT.CODSUCURSAL WHERE PT.CODEMPRESA = @EMPRESA " & condiciones
+        Dim desde As String = "FROM PAGOCAJATARJETAS PT INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PT.CODSUCURSAL LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = PT.CODCLIENTE WHERE PT.CODEMPRESA = @EMPRESA " & condiciones
         Dim consulta As String = If(detalle,
             "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, CONVERT(VARCHAR(10), PT.FECHAPAGO, 103) AS FECHAPAGO, RTRIM(ISNULL(PT.NUMCUENTA, '')) AS NUMCUENTA, " & importes & " " & desde &
             " ORDER BY S.NUMSUCURSAL, PT.FECHAPAGO",
@@ -367,11 +367,42 @@ Partial Public Class Informes
             "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
     End Function
 
+    ''' <summary>
+    ''' The printout of a purchase reception (COMPRASRECEPCION): its header (branch, supplier, voucher,
+    ''' number, date, currency) and its lines with the quantity received, the cost and the prices.
+    ''' </summary>
+    Public Function ImpRecepcion(ByVal codRecepcion As Long) As DataSet
+        Return LlenarInforme("Recepcion", "SELECT RTRIM(R.NUMRECEPCION) AS NUMRECEPCION, CONVERT(VARCHAR(10), R.FECHARECEPCION, 103) AS FECHARECEPCION, " &
+            "S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(PR.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(PR.APELLIDO, '')) + ' ' + RTRIM(ISNULL(PR.NOMBRE, '')) AS PROVEEDOR, " &
+            "ISNULL(RTRIM(T.DESCOMPROBANTE), '') AS COMPROBANTE, ISNULL(RTRIM(M.DESMONEDA), '') AS MONEDA, RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, " &
+            "D.CANTIDAD, D.COSTOPRORRATEADO, D.CANTIDAD * D.COSTOPRORRATEADO AS TOTAL, D.PRECIOMAY, D.PRECIOMIN, ISNULL(RTRIM(D.OBSERVACION), '') AS OBSERVACION " &
+            "FROM COMPRASRECEPCION R INNER JOIN COMPRASRECEPCIONDETALLE D ON D.CODRECEPCION = R.CODRECEPCION INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = R.CODSUCURSAL INNER JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = R.CODPROVEEDOR " &
+            "LEFT JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = R.CODCOMPROBANTE LEFT JOIN MONEDA M ON M.CODMONEDA = R.CODMONEDA " &
+            "WHERE R.CODEMPRESA = @EMPRESA AND R.CODRECEPCION = @RECEPCION ORDER BY D.CODDETRECEPCION", "@RECEPCION", codRecepcion)
+    End Function
+
     ''' <summary>A date typed on a screen (dd/mm/yyyy) as a date for a parameter; DBNull when it is empty.</summary>
     Private Shared Function Fecha(ByVal texto As String) As Object
         Dim valor As Date
         If Date.TryParse(If(texto, "").Trim, valor) Then Return valor
         Return DBNull.Value
     End Function
+    ''' <summary>
+    ''' The labels of a purchase (Compras' Etiquetas): its lines as the label screens' lines (Lin,
+    ''' Codigo, Descripcion, Cantidad, CodProducto, Precio, the product's lowest sale price of the
+    ''' branch), a label a unit bought, with the branch's name where the label screens put the phone.
+    ''' </summary>
+    Public Function ImpEtiquetasCompras(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long,
+                                        ByVal decimales As Integer, ByVal desSucursal As String, ByVal codCompra As Long) As DataSet
+        Dim lineas As DataTable = LlenarInforme("Lineas", "SELECT D.LINEANUMERO AS Lin, RTRIM(P.CODIGOBARRA) AS Codigo, RTRIM(P.DESPRODUCTO) AS Descripcion, " &
+            "CONVERT(VARCHAR(20), D.CANTIDADCOMPRA) AS Cantidad, P.CODPRODUCTO AS CodProducto, " &
+            "CONVERT(VARCHAR(30), ROUND(ISNULL((SELECT MIN(PR.PRECIOVENTA) FROM PRECIO PR WHERE PR.CODPRODUCTO = P.CODPRODUCTO AND PR.CODSUCURSAL = @SUCURSAL), 0), @DECIMALES)) AS Precio " &
+            "FROM COMPRASDETALLE D INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE D.CODCOMPRA = @CODIGO ORDER BY D.LINEANUMERO",
+            "@SUCURSAL", codSucursal, "@DECIMALES", decimales, "@CODIGO", codCompra).Tables(0)
+        lineas.Columns.Remove("EMPRESA")
+        Return Etiquetas("Etiqueta", lineas, desSucursal)
+    End Function
+
 End Class
 End Namespace
