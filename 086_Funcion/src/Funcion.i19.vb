@@ -186,4 +186,14 @@ Partial Public Class Funcion
                                 "@VALOR", If(valor, ""), "@EMPRESA", codEmpresa)
     End Function
 
+    ''' <summary>
+    ''' Predeterminado's other rows: those of the company that are not the default (the priority
+    ''' column is not 1), the first by code first, as the wedding list takes its currency.
+    ''' </summary>
+    Public Function NoPredeterminado(ByVal campo_codigo As String, ByVal campo_numero As String, ByVal campo_descripcion As String, ByVal nombre_tabla As String,
+                                     ByVal codigo_empresa As Long, Optional ByVal campo_prioridad As String = "PRIORIDAD") As DataSet
+        Return EnDataSet(Tabla_Parametros("SELECT " & campo_codigo & ", RTRIM(" & campo_numero & ") AS " & campo_numero & ", RTRIM(" & campo_descripcion & ") AS " & campo_descripcion &
+                                          " FROM " & nombre_tabla & " WHERE CODEMPRESA = @EMPRESA AND ISNULL(" & campo_prioridad & ", 0) <> 1 ORDER BY " & campo_codigo, "@EMPRESA", codigo_empresa))
+    End Function
+
 End Class

@@ -355,5 +355,10 @@ Partial Public Class Informes
             "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
     End Function
 
+    ''' <summary>The printed wedding list (impBodaConCliente / SinCliente): the quote it is saved as, printed as ImpPresupuestos prints a quote; valor is its format.</summary>
+    Public Function ImpBoda(ByVal codPresupuesto As Object, ByVal decimales As Integer, ByVal valor As Byte) As DataSet
+        Return ImpPresupuestos(Esquema(), empCodigo, Empresa(empCodigo), 0, "", CLng(Val(codPresupuesto & "")), decimales, CStr(valor))
+    End Function
+
 End Class
 End Namespace

@@ -11,7 +11,7 @@ Partial Public Class Boda
     ''' </summary>
     Private Sub IvaPredeterminado()
         Dim ds As New DataSet
-        Dim dtIva As New DataTable
+        Dim dtIva As New DataSet
 
         Try
             TextBox12.DataBindings.Clear()
@@ -20,7 +20,7 @@ Partial Public Class Boda
             ds = funcion.Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", EmpCodigo, "PRIORIDAD")
             TextBox12.DataBindings.Add(New Binding("Text", ds, "Table.CODIVA"))
             ' Reads TextBox12.Text straight after binding; an empty code gives Val 0.
-            dtIva = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text))
+            dtIva = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", dtIva, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", dtIva, "Table.COHEFICIENTE"))
 

@@ -448,14 +448,14 @@ Partial Public Class Boda
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         ' Backspace, Enter, space and '*' are allowed along with the letters, digits and symbols.
         ' Every other key is swallowed.
-        Dim TF As Object = "abcdefghijklmnñopqrstuvwxyzABCDEFGHIJKLMNÑOPQRSTUVWXYZáéíóúÁÉÍÓÚ/&#@0123456789" & Chr(vbKeyBack) & Chr(vbKeyReturn) & " *"
+        Dim TF As Object = "abcdefghijklmnñopqrstuvwxyzABCDEFGHIJKLMNÑOPQRSTUVWXYZáéíóúÁÉÍÓÚ/&#@0123456789" & Chr(Keys.Back) & Chr(Keys.Return) & " *"
         If InStr(TF, Chr(KeyAscii)) = 0 Then KeyAscii = 0
-        If KeyAscii = vbKeyReturn Then
+        If KeyAscii = Keys.Return Then
 
             TextBox3.Focus()
         End If
         'buscar tabla
-        If KeyAscii = vbKeyMultiply Then
+        If KeyAscii = Asc("*") Then
             Call Buscar_Tabla("SUCURSAL", "DESSUCURSAL", "CODSUCURSAL", "NUMSUCURSAL", "Buscar Sucursal", "", "", "", "", "", "", "", "", "", "", "", "")
             ' Campo_clave_tablas = "0" means nothing was picked, so the branch fields are left
             ' unchanged.
@@ -477,12 +477,12 @@ Partial Public Class Boda
     Private Sub TextBox3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox3.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
 
-        If KeyAscii = vbKeyReturn Then
+        If KeyAscii = Keys.Return Then
 
             TextBox2.Focus()
         End If
         'buscar tabla
-        If KeyAscii = vbKeyMultiply Then
+        If KeyAscii = Asc("*") Then
             Call Buscar_Tabla("TIPOCOMPROBANTE", "DESCOMPROBANTE", "CODCOMPROBANTE", "NUMTIPOCOMPRO", "Buscar Tipo de Comprobante", "", "", "", "", "", "", "", "", "", "", "", "")
             If Campo_clave_tablas <> 0 Then
                 TextBox3.Tag = Val(Campo_clave_tablas)
@@ -499,11 +499,11 @@ Partial Public Class Boda
     Private Sub Fecha1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Fecha1.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
 
-        If KeyAscii = vbKeyReturn Then
+        If KeyAscii = Keys.Return Then
 
             Fecha2.Focus()
         End If
-        If KeyAscii = vbKeyMultiply Then
+        If KeyAscii = Asc("*") Then
 
             Call Mensaje(Fecha1.Mensaje, WinPopup1)
             e.Handled = True
@@ -521,15 +521,15 @@ Partial Public Class Boda
             KeyAscii = 0
         Else
 
-            If KeyAscii = vbKeyReturn Then
+            If KeyAscii = Keys.Return Then
 
                 TextBox8.Focus()
             End If
-            If KeyAscii = vbKeyAdd Then
+            If KeyAscii = Asc("+") Then
 
                 Call Mensaje("Ingrese datos del Nuevo Cliente", WinPopup1)
 
-                Dim frmCliente As New ClienteRapidoBoda
+                Dim frmCliente As New ClienteRapido
 
                 frmCliente.codSucursal = TextBox17.Tag
                 frmCliente.win = WinPopup1
@@ -556,7 +556,7 @@ Partial Public Class Boda
                 KeyAscii = 0
             End If
 
-            If KeyAscii = vbKeyMultiply Then
+            If KeyAscii = Asc("*") Then
 
                 Call Buscar_Tabla("CLIENTES", "(RTRIM(APELLIDO)+' '+ RTRIM(NOMBRE))", "CODCLIENTE", "NUMCLIENTE", "Buscar Clientes", "", "", "", "RUC", "Ruc", "NUMCEDULA", "Cédula", "", "", "", "", "")
 

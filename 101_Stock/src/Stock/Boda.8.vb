@@ -239,9 +239,9 @@ Partial Public Class Boda
                 TextBox9.Focus()
             End If
             If KeyAscii = 43 Then
-                Dim ClienteRapido As ClienteRapidoBoda
+                Dim ClienteRapido As ClienteRapido
                 Mensaje("Ingrese datos del Nuevo Cliente", WinPopup1)
-                ClienteRapido = New ClienteRapidoBoda
+                ClienteRapido = New ClienteRapido
                 ClienteRapido.codSucursal = TextBox17.Tag
                 ClienteRapido.win = WinPopup1
                 If ClienteRapido.ShowDialog = Windows.Forms.DialogResult.OK Then
