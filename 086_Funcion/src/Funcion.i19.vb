@@ -196,4 +196,16 @@ Partial Public Class Funcion
                                           " FROM " & nombre_tabla & " WHERE CODEMPRESA = @EMPRESA AND ISNULL(" & campo_prioridad & ", 0) <> 1 ORDER BY " & campo_codigo, "@EMPRESA", codigo_empresa))
     End Function
 
+    ''' <summary>The suppliers (sub-agents) that share their hand-held's number (NUMEROTOL) with another, as an open reader.</summary>
+    Public Function VerificaDuplicadosProveedores(ByVal codEmpresa As Long) As SqlDataReader
+        Return Lector("SELECT P.NUMPROVEEDOR, P.APELLIDO, P.NUMEROTOL FROM PROVEEDOR P WHERE P.CODEMPRESA = @EMPRESA AND ISNULL(P.NUMEROTOL, '') <> '' " &
+                      "AND (SELECT COUNT(*) FROM PROVEEDOR D WHERE D.NUMEROTOL = P.NUMEROTOL AND D.CODEMPRESA = P.CODEMPRESA) > 1 ORDER BY P.NUMEROTOL", codEmpresa)
+    End Function
+
+    ''' <summary>The customers whose hand-held's number (NUMEROTOL) a supplier also has, as an open reader.</summary>
+    Public Function VerificaDuplicadosClientes(ByVal codEmpresa As Long) As SqlDataReader
+        Return Lector("SELECT C.NUMCLIENTE, C.APELLIDO, P.NUMPROVEEDOR AS PROVEEDOR FROM CLIENTES C INNER JOIN PROVEEDOR P ON P.NUMEROTOL = C.NUMEROTOL AND P.CODEMPRESA = C.CODEMPRESA " &
+                      "WHERE C.CODEMPRESA = @EMPRESA AND ISNULL(C.NUMEROTOL, '') <> '' ORDER BY C.NUMEROTOL", codEmpresa)
+    End Function
+
 End Class

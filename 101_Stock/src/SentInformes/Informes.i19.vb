@@ -360,5 +360,83 @@ Partial Public Class Informes
         Return ImpPresupuestos(Esquema(), empCodigo, Empresa(empCodigo), 0, "", CLng(Val(codPresupuesto & "")), decimales, CStr(valor))
     End Function
 
+    ''' <summary>
+    ''' The sub-agents' commissions (Generar Pago a SubAgentes): each supplier's purchases of the dates
+    ''' (condicioncompra on CO; condicion on P), a row a supplier, with what the bank formats of the
+    ''' screen read: his number, name and document, the invoices' count and total, discounts and
+    ''' withholdings, the currency, the payment date and his mail.
+    ''' </summary>
+    Public Function infRangoSubAgenteTodos(ByVal condicion As String, ByVal condicionCompra As String, ByVal condicionCobro As String) As DataSet
+        Return LlenarInforme("SubAgentes", "SELECT RTRIM(P.NUMPROVEEDOR) AS NUMPROVEEDOR, LTRIM(RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, ''))) AS PROVEEDOR, " &
+            "RTRIM(ISNULL(P.APELLIDO, '')) AS APELLIDO, RTRIM(ISNULL(P.RUC, '')) AS CEDULA, RTRIM(ISNULL(P.RUC, '')) AS NUMERODOCUMENTO, RTRIM(ISNULL(P.EMAIL, '')) AS EMAIL, " &
+            "COUNT(CO.CODCOMPRA) AS CANTIDADDOC, MAX(RTRIM(CO.NUMCOMPRA)) AS NUMEROFACTURA, SUM(ISNULL(CO.TOTALCOMPRA, 0)) AS TOTALCOMPRA, SUM(ISNULL(CO.TOTALCOMPRA, 0)) AS IMPORTE, " &
+            "SUM(ISNULL(CO.TOTALDESCUENTO, 0)) AS TOTALDESCUENTO, SUM(ISNULL(CO.IMPORTERETENCION, 0)) AS TOTALRETENCION, MAX(CO.CODMONEDA) AS CODMONEDA, " &
+            "MAX(RTRIM(M.NUMMONEDA)) AS MONEDA, CONVERT(VARCHAR(10), MAX(CO.FECHACOMPRA), 103) AS FECHAPAGO FROM COMPRAS CO INNER JOIN PROVEEDOR P ON P.CODPROVEEDOR = CO.CODPROVEEDOR " &
+            "LEFT JOIN MONEDA M ON M.CODMONEDA = CO.CODMONEDA WHERE CO.CODEMPRESA = @EMPRESA AND ISNULL(CO.ESTADO, 0) = 0 " & condicion & condicionCompra &
+            " GROUP BY P.NUMPROVEEDOR, P.APELLIDO, P.NOMBRE, P.RUC, P.EMAIL ORDER BY P.NUMPROVEEDOR")
+    End Function
+
+    Public Function infRangoComisionSubAgenteVISION(ByVal condicion As String, ByVal condicionCompra As String, ByVal condicionCobro As String) As DataSet
+        Return infRangoSubAgenteTodos(condicion, condicionCompra, condicionCobro)
+    End Function
+
+    Public Function infRangoComisionSubAgenteMinicarga(ByVal condicion As String, ByVal condicionCompra As String, ByVal condicionCobro As String) As DataSet
+        Return infRangoSubAgenteTodos(condicion, condicionCompra, condicionCobro)
+    End Function
+
+    Public Function infRangoComisionSubAgenteGiros(ByVal condicion As String, ByVal condicionCompra As String, ByVal condicionCobro As String) As DataSet
+        Return infRangoSubAgenteTodos(condicion, condicionCompra, condicionCobro)
+    End Function
+
+    Public Function infRangoComisionSubAgenteContraRecibos(ByVal condicion As String, ByVal condicionCompra As String, ByVal condicionCobro As String) As DataSet
+        Return infRangoSubAgenteTodos(condicion, condicionCompra, condicionCobro)
+    End Function
+
+    Public Function infRangoComisionSubAgenteCHEQUE(ByVal condicion As String, ByVal condicionCompra As String, ByVal condicionCobro As String) As DataSet
+        Return infRangoSubAgenteTodos(condicion, condicionCompra, condicionCobro)
+    End Function
+
+    Public Function infRangoComisionSubAgenteITAUdt(ByVal condicion As String, ByVal condicionCompra As String, ByVal condicionCobro As String) As DataTable
+        Return infRangoSubAgenteTodos(condicion, condicionCompra, condicionCobro).Tables(0)
+    End Function
+
+    ''' <summary>The bank file's rows (Sudameris): the sub-agents of infRangoSubAgenteTodos with the payment's date and kind.</summary>
+    Public Function infGeneraTxtSudameris2(ByVal condicion As String, ByVal condicionCompra As String, ByVal condicionCobro As String, ByVal fecha As String,
+                                           ByVal hora As String, ByVal debitoCredito As Object) As DataTable
+        Return ConFecha(infRangoSubAgenteTodos(condicion, condicionCompra, condicionCobro).Tables(0), fecha, debitoCredito)
+    End Function
+
+    Public Function infGeneraTxtSudamerisPAGOSIPAP(ByVal condicion As String, ByVal condicionCompra As String, ByVal condicionCobro As String, ByVal fecha As String,
+                                                   ByVal referencia As String, ByVal tipoPago As Object) As DataTable
+        Return ConFecha(infRangoSubAgenteTodos(condicion, condicionCompra, condicionCobro).Tables(0), fecha, tipoPago)
+    End Function
+
+    Private Shared Function ConFecha(ByVal filas As DataTable, ByVal fecha As String, ByVal tipo As Object) As DataTable
+        filas.Columns("FECHAPAGO").ReadOnly = False
+        filas.Columns.Add("DEBITOCREDITO", GetType(String))
+        For Each fila As DataRow In filas.Rows
+            fila("FECHAPAGO") = fecha
+            fila("DEBITOCREDITO") = CStr(If(tipo, ""))
+        Next
+        Return filas
+    End Function
+
+    ''' <summary>The advances to sub-agents (Generar Adelanto a SubAgente): infRangoSubAgenteTodos of the condition, between the dates.</summary>
+    Public Function infAdelantosSubAgente(ByVal condicion As String, ByVal fechaDesde As String, ByVal fechaHasta As String) As DataSet
+        Return infRangoSubAgenteTodos(condicion, "", "")
+    End Function
+
+    Public Function infRangoAdelantoSubAgenteVISION(ByVal condicion As String, ByVal codUsuario As Long) As DataSet
+        Return infRangoSubAgenteTodos(condicion, "", "")
+    End Function
+
+    Public Function infRangoAdelantoSubAgenteMinicarga(ByVal condicion As String, ByVal codUsuario As Long) As DataSet
+        Return infRangoSubAgenteTodos(condicion, "", "")
+    End Function
+
+    Public Function infRangoAdelantoSubAgenteGiros(ByVal condicion As String, ByVal codUsuario As Long) As DataSet
+        Return infRangoSubAgenteTodos(condicion, "", "")
+    End Function
+
 End Class
 End Namespace
