@@ -55,5 +55,73 @@ Partial Public Class Informes
                       "DESDE1", (desde1 & " " & desDesde1).Trim, "HASTA1", (hasta1 & " " & desHasta1).Trim, "DESDE2", (desde2 & " " & desDesde2).Trim, "HASTA2", (hasta2 & " " & desHasta2).Trim,
                       "DESDE3", (desde3 & " " & desDesde3).Trim, "HASTA3", (hasta3 & " " & desHasta3).Trim, "DESDE4", (desde4 & " " & desDesde4).Trim, "HASTA4", (hasta4 & " " & desHasta4).Trim))
     End Function
+
+    ''' <summary>The return's credit note as the older return screens ask for it (with the branch they print): ImpNotaDeCreditoDE's.</summary>
+    Public Function ImpDevolucion(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal desSucursal As String,
+                                  ByVal codDevolucion As Object, ByVal canDecimales As Integer) As DataSet
+        Return ImpNotaDeCreditoDE(codEmpresa, CLng(Val(codDevolucion)), canDecimales, esquema)
+    End Function
+
+    Public Function ImpNotaDeCreditoDE(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal esquema2 As String, ByVal codSucursal As Long,
+                                       ByVal desSucursal As String, ByVal codDevolucion As Long, ByVal canDecimales As Integer, ByVal ParamArray referencias() As String) As DataSet
+        Return ImpNotaDeCreditoDE(codEmpresa, codDevolucion, canDecimales, esquema)
+    End Function
+
+    ''' <summary>
+    ''' The credit note of DevolucionNeta, pre-printed (ImpDevolucionNvoFormato) or printed by the
+    ''' program with its timbrado (ImpDevolucionNvoFormatoAUT): ImpDevolucionNvoFormatoAUT_2022's layout.
+    ''' </summary>
+    Public Function ImpDevolucionNvoFormato(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal desSucursal As String,
+                                            ByVal codDevolucion As Long, ByVal canDecimales As Integer, ByVal imprimeDescuento As String, ByVal referencia1 As String,
+                                            ByVal referencia2 As String) As DataSet
+        Return ImpDevolucionNvoFormatoAUT_2022(esquema, codEmpresa, desEmpresa, codSucursal, desSucursal, codDevolucion, canDecimales, imprimeDescuento, referencia1, referencia2,
+                                               "", "", "", "", "", "")
+    End Function
+
+    Public Function ImpDevolucionNvoFormatoAUT(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal desSucursal As String,
+                                               ByVal codDevolucion As Long, ByVal canDecimales As Integer, ByVal imprimeDescuento As String, ByVal referencia1 As String,
+                                               ByVal referencia2 As String, ByVal timbrado As String, ByVal habilitacion As String, ByVal inicioVigencia As String,
+                                               ByVal finVigencia As String, ByVal copia As String, ByVal vendedor As String) As DataSet
+        Return ImpDevolucionNvoFormatoAUT_2022(esquema, codEmpresa, desEmpresa, codSucursal, desSucursal, codDevolucion, canDecimales, imprimeDescuento, referencia1, referencia2,
+                                               timbrado, habilitacion, inicioVigencia, finVigencia, copia, vendedor)
+    End Function
+
+    ''' <summary>
+    ''' The record of a return's products still to be delivered: Cabecera holds company, branch, the
+    ''' voucher type and number that the screen hands in, the return's date and customer and the
+    ''' quantity pending (Campo1-7); Detalle the return's lines: barcode, description, quantity.
+    ''' </summary>
+    Public Function ConstanciaProductoPendiente(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal canDecimales As Integer,
+                                                ByVal desSucursal As String, ByVal codDevolucion As Long, ByVal tipoComprobante As String, ByVal numero As String,
+                                                ByVal cantidadPendiente As Object) As DataSet
+        Dim cabecera As String = "SELECT @EMPRESADES AS Campo1, @SUCURSALDES AS Campo2, @COMPROBANTE AS Campo3, @NUMERO AS Campo4, " &
+              "CONVERT(VARCHAR(10), D.FECHADEVOLUCION, 103) AS Campo5, RTRIM(ISNULL(C.APELLIDO, '')) + ' ' + RTRIM(ISNULL(C.NOMBRE, '')) AS Campo6, @PENDIENTE AS Campo7 " &
+              "FROM DEVOLUCION D LEFT JOIN CLIENTES C ON C.CODCLIENTE = D.CODCLIENTE WHERE D.CODDEVOLUCION = @CODIGO AND D.CODEMPRESA = @EMPRESA"
+        Dim detalle As String = "SELECT RTRIM(ISNULL(P.CODIGOBARRA, '')) AS Campo1, RTRIM(ISNULL(P.DESPRODUCTO, '')) AS Campo2, D.CANTIDADDEVUELTA AS Numero1 " &
+              "FROM DEVOLUCIONDETALLE D LEFT JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE D.CODDEVOLUCION = @CODIGO ORDER BY D.LINEANUMERO"
+        Return Comprobante(esquema, cabecera, detalle, codEmpresa, desEmpresa, desSucursal, codDevolucion, canDecimales,
+                           "@COMPROBANTE", tipoComprobante, "@NUMERO", numero, "@PENDIENTE", Convert.ToString(cantidadPendiente))
+    End Function
+
+    ''' <summary>
+    ''' The purchases' journal entry (Reportes.infSubDiarioCompra) that DigCompra_Nuevo_Completo
+    ''' works out: its script (asiento) fills the entries (@CONCOMPRAS) and their lines
+    ''' (@CONCOMPRASDETALLE, TIPOMOVIMIENTO 1 the credit side), which are read with their accounts,
+    ''' rounded to canDecimales. The other arguments are the range and options of the journal's screen.
+    ''' </summary>
+    Public Function InfSubDiarioCompraMIMC(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal desSucursal As String,
+                                           ByVal tipo As Integer, ByVal opcion1 As Integer, ByVal opcion2 As Integer, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                           ByVal procesoDesde As String, ByVal procesoHasta As String, ByVal codProveedor As Long, ByVal opcion3 As Integer, ByVal opcion4 As Integer,
+                                           ByVal opcion5 As Integer, ByVal resumido As Boolean, ByVal opcion6 As Integer, ByVal opcion7 As Integer, ByVal opcion8 As Integer,
+                                           ByVal opcion9 As Integer, ByVal tamano As String, ByVal opcion10 As Integer, ByVal opcion11 As Integer, ByVal opcion12 As Integer,
+                                           ByVal opcion13 As Integer, ByVal canDecimales As Integer, ByVal asiento As String) As DataSet
+        Return LlenarInforme("SubDiarioCompra", asiento & " SELECT RTRIM(C.NUMCOMPRA) AS NUMCOMPRA, CONVERT(VARCHAR(10), C.FECCOMPROBANTE, 103) AS FECHA, " &
+            "RTRIM(ISNULL(PL.NUMPLANCUENTA, '')) AS NUMPLANCUENTA, RTRIM(ISNULL(PL.DESPLANCUENTA, '')) AS DESPLANCUENTA, RTRIM(ISNULL(D.COMENTARIO, '')) AS COMENTARIO, " &
+            "CASE WHEN D.TIPOMOVIMIENTO = 1 THEN 0 ELSE ROUND(D.IMPORTEEXENTO + D.IMPORTENETOGRAVADO, @DECIMALES) END AS DEBE, " &
+            "CASE WHEN D.TIPOMOVIMIENTO = 1 THEN ROUND(D.IMPORTEEXENTO + D.IMPORTENETOGRAVADO, @DECIMALES) ELSE 0 END AS HABER " &
+            "FROM @CONCOMPRAS C INNER JOIN @CONCOMPRASDETALLE D ON D.CODCONCOMPRA = C.CODCONCOMPRA LEFT JOIN PLANCUENTAS PL ON PL.CODPLANCUENTA = D.CODPLANCUENTA " &
+            "ORDER BY C.CODCONCOMPRA, D.CONLINEA",
+            "@DECIMALES", canDecimales, "SUCURSAL", desSucursal, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
 End Class
 End Namespace
