@@ -438,5 +438,22 @@ Partial Public Class Informes
         Return infRangoSubAgenteTodos(condicion, "", "")
     End Function
 
+
+    ''' <summary>
+    ''' The printed self-invoice (Reportes.impAutoFacturaElectronica): the purchase as ImpCompra lays
+    ''' it out, with its CDC (COMPRASDE) as Campo8 of the Cabecera.
+    ''' </summary>
+    Public Function ImpAutoFacutraElectronica(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal desSucursal As String,
+                                              ByVal codCompra As Long, ByVal decimales As Integer) As DataSet
+        Dim ds As DataSet = ImpCompra(esquema, codEmpresa, desEmpresa, 0, desSucursal, codCompra, decimales)
+        Dim cabecera As DataTable = ds.Tables("Cabecera")
+        If Not cabecera.Columns.Contains("Campo8") Then cabecera.Columns.Add("Campo8", GetType(String))
+        Dim cdc As String = Escalar("SELECT CDC FROM COMPRASDE WHERE CODCOMPRA = @CODIGO", codCompra)
+        For Each fila As DataRow In cabecera.Rows
+            fila("Campo8") = cdc
+        Next
+        Return ds
+    End Function
+
 End Class
 End Namespace

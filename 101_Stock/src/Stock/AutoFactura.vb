@@ -8,12 +8,12 @@ Partial Public Class AutoFactura
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Class-level Dim is Private. These objects stay Nothing until assigned, so any member called
-    ''' on them before then throws NullReferenceException.
+    ''' Class-level Dim is Private. The helpers are made with the form (the screen has no Load that
+    ''' would make them).
     ''' </summary>
-    Dim sentFuncion As Funcion.Funcion
-    Dim sentfuncion2 As Funcion.Cadenas
-    Dim sentCompras As SentCompras.Compra
+    Dim sentFuncion As New Funcion.Funcion
+    Dim sentfuncion2 As New Funcion.Cadenas
+    Dim sentCompras As New SentCompras.Compra
     ''' <summary>
     ''' Both names are typed As Object, so any member used on them is late-bound and only checked
     ''' when it runs, with no compile-time help.
@@ -71,7 +71,7 @@ Partial Public Class AutoFactura
     ''' Integer, starting at 0 until set.
     ''' </summary>
     Dim NumeroAnterior As Integer
-    Dim sentdetpc As SentRangoComprobanteDetalle.SentRangoComprobanteDetalle
+    Dim sentdetpc As New SentRangoComprobanteDetalle.SentRangoComprobanteDetalle
     ''' <summary>
     ''' As String, leading zeros in the number are kept, unlike a numeric type.
     ''' </summary>

@@ -6,3 +6,10 @@ CREATE TABLE FALTA_PROD (
     FECHAFALTA DATETIME, FALTA INT
 )
 GO
+
+-- Autofactura (and the debit notes' collection branch): the collection branches of a company, with
+-- the establishment and dispatch point of their vouchers' numbers.
+CREATE TABLE SUCURSAL_COB (
+    CODSUCURSALCOB NUMERIC(18,0) NOT NULL PRIMARY KEY, CODEMPRESA NUMERIC(18,0), ESTABLECIMIENTO VARCHAR(3), PUNTO_EXPEDICION VARCHAR(3)
+)
+GO
