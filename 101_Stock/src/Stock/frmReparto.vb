@@ -5,8 +5,8 @@ Imports BD
 Namespace stock
 Partial Public Class frmReparto
     Inherits System.Windows.Forms.Form
-    Dim sentReparto As Reparto
-    Dim sentFuncion As Funcion.Funcion
+    Dim sentReparto As New Reparto
+    Dim sentFuncion As New Funcion.Funcion
     Dim dsVentas, dsDetalle As DataSet
     Dim ser As BD.ABD
     Dim sql As String
