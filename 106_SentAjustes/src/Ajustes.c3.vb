@@ -42,13 +42,14 @@ Partial Public Class Ajustes
                         "@EMPRESA", codigo_empresa, "@NIVEL", nivel, "@SUCURSAL", codigo_sucursal)
     End Function
 
-    ''' <summary>The header of an adjustment (Table): branch, voucher, number, date, concept, observation, currency, rates, type and total cost.</summary>
+    ''' <summary>The header of an adjustment (Table): branch, voucher, number, date, concept, observation, currency, rates, type, total cost, user and expiry date.</summary>
     Public Function DsRecorrerDescripcion(ByVal codigoAjuste As Long, ByVal codigo_empresa As Long) As DataSet
         Return Consulta("SELECT S.CODSUCURSAL, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
                         "TC.CODCOMPROBANTE, RTRIM(TC.NUMTIPOCOMPRO) AS NUMTIPOCOMPRO, RTRIM(TC.DESCOMPROBANTE) AS DESCOMPROBANTE, " &
                         "A.NUMAJUSTE, CONVERT(VARCHAR(10), A.FECHAAJUSTE, 103) AS FECHAAJUSTE, C.CODCONCEPTO, RTRIM(C.NUMCONCEPTO) AS NUMCONCEPTO, " &
                         "RTRIM(C.DESCONCEPTO) AS DESCONCEPTO, ISNULL(RTRIM(A.OBSERVACION), '') AS OBSERVACION, A.TIPOAJUSTE, A.COTIZACION1, A.COTIZACION2, " &
-                        "ISNULL(A.TOTALCOSTOAJUSTE, 0) AS TOTALCOSTOAJUSTE, M.CODMONEDA, RTRIM(M.NUMMONEDA) AS NUMMONEDA, RTRIM(M.DESMONEDA) AS DESMONEDA " &
+                        "ISNULL(A.TOTALCOSTOAJUSTE, 0) AS TOTALCOSTOAJUSTE, M.CODMONEDA, RTRIM(M.NUMMONEDA) AS NUMMONEDA, RTRIM(M.DESMONEDA) AS DESMONEDA, " &
+                        "A.CODUSUARIO, CONVERT(VARCHAR(10), A.FECHAVENCIMIENTO, 103) AS FECHAVENCIMIENTO " &
                         "FROM AJUSTE A INNER JOIN SUCURSAL S ON A.CODSUCURSAL = S.CODSUCURSAL INNER JOIN TIPOCOMPROBANTE TC ON A.CODCOMPROBANTE = TC.CODCOMPROBANTE " &
                         "LEFT JOIN CONCEPTO C ON A.CODCONCEPTO = C.CODCONCEPTO INNER JOIN MONEDA M ON A.CODMONEDA = M.CODMONEDA " &
                         "WHERE A.CODAJUSTE = @CODIGO AND A.CODEMPRESA = @EMPRESA", "@CODIGO", codigoAjuste, "@EMPRESA", codigo_empresa)
@@ -64,11 +65,12 @@ Partial Public Class Ajustes
         Return cmd.ExecuteReader(CommandBehavior.CloseConnection)
     End Function
 
-    ''' <summary>A product's data for a line (Table): description, currency, last and average cost, its VAT and discount rates.</summary>
+    ''' <summary>A product's data for a line (Table): description, currency, last and average cost, its VAT and discount rates, its line.</summary>
     Public Function Productos_Datos(ByVal codigo_de_producto As Long, ByVal codigo_empresa As Long, ByVal codigo_sucursal As Long, ByVal codigo_tipocliente As Long,
                                    ByVal codigo_moneda As Long) As DataSet
         Return Consulta("SELECT P.CODPRODUCTO, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, P.CODMONEDA, ISNULL(P.ULTIMOCOSTO, 0) AS ULTIMOCOSTO, ISNULL(P.COSTOPP, 0) AS COSTOPROMEDIO, " &
-                        "ISNULL(I.PORCENTAJEIVA, 0) AS PORCENTAJEIVA, ISNULL(I.COHEFICIENTE, 0) AS COHEFICIENTEIVA, ISNULL(D.PORCENTAJEDESCUENTO, 0) AS PORCENTAJEDESCUENTO " &
+                        "ISNULL(I.PORCENTAJEIVA, 0) AS PORCENTAJEIVA, ISNULL(I.COHEFICIENTE, 0) AS COHEFICIENTEIVA, ISNULL(D.PORCENTAJEDESCUENTO, 0) AS PORCENTAJEDESCUENTO, " &
+                        "P.CODLINEA, ISNULL(P.COSTOPP, 0) AS COSTOPP " &
                         "FROM PRODUCTOS P LEFT JOIN IVA I ON I.CODIVA = P.CODIVA LEFT JOIN DESCUENTOPRODUCTO D ON D.CODDESCUENTO = P.CODDESCUENTO " &
                         "WHERE P.CODPRODUCTO = @CODIGO AND P.CODEMPRESA = @EMPRESA", "@CODIGO", codigo_de_producto, "@EMPRESA", codigo_empresa)
     End Function

@@ -108,4 +108,17 @@ Partial Public Class Transferencias
         Return comando.ExecuteReader(CommandBehavior.CloseConnection)
     End Function
 
+
+    ''' <summary>
+    ''' The TPY cards of a product whose numbers lie between desde and hasta (as text of one length)
+    ''' in stock (ESTADO 0) in the branch: with modo 0 a row a card (CODIGO, CODPRODUCTO, NUMTPY,
+    ''' CANTIDAD 1), as a transfer lists them; with any other modo one row with their count (CANTIDAD).
+    ''' </summary>
+    Public Function CargarTarjetas(ByVal codProducto As Long, ByVal desde As String, ByVal hasta As String, ByVal codSucursal As Long, ByVal modo As Integer) As SqlDataReader
+        Dim filtro As String = " FROM TPYSTOCK WHERE CODPRODUCTO = @PRODUCTO AND CODSUCURSAL = @SUCURSAL AND ISNULL(ESTADO, 0) = 0 " &
+                               "AND LEN(RTRIM(NUMPTY)) = LEN(@DESDE) AND RTRIM(NUMPTY) BETWEEN @DESDE AND @HASTA"
+        Return Lector(If(modo = 0, "SELECT CODTPY AS CODIGO, CODPRODUCTO, RTRIM(NUMPTY) AS NUMTPY, 1 AS CANTIDAD" & filtro & " ORDER BY NUMPTY", "SELECT COUNT(*) AS CANTIDAD" & filtro),
+                      "@PRODUCTO", codProducto, "@SUCURSAL", codSucursal, "@DESDE", If(desde, "").Trim, "@HASTA", If(hasta, "").Trim)
+    End Function
+
 End Class

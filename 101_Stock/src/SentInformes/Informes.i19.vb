@@ -455,5 +455,23 @@ Partial Public Class Informes
         Return ds
     End Function
 
+
+    ''' <summary>
+    ''' The printed telephone goods' adjustment (AjustesNuevo): ImpAjuste by its code, with the
+    ''' serialised units it moved as Series (a row a unit: barcode, description, kind and number in
+    ''' Campo1-4). The lines' codes of Principal (cards, equipment, SIM cards, the express top-up
+    ''' product) come as the screen hands them; each unit's table tells its kind.
+    ''' </summary>
+    Public Function ImpAjuste(ByVal codAjuste As Long, ByVal tarjetas As String, ByVal esn As String, ByVal simcard As String, ByVal cargaExpres As String) As DataSet
+        Dim ds As DataSet = ImpAjuste(codAjuste, 0)
+        Dim series As DataSet = LlenarInforme("Series", "SELECT RTRIM(P.CODIGOBARRA) AS Campo1, RTRIM(P.DESPRODUCTO) AS Campo2, U.TIPO AS Campo3, RTRIM(U.NUMERO) AS Campo4 FROM (" &
+            "SELECT CODPRODUCTO, 'EQUIPO' AS TIPO, ESN AS NUMERO FROM EQUIPOSSTOCK WHERE CODAJUSTE = @CODIGO UNION ALL " &
+            "SELECT CODPRODUCTO, 'SIMCARD', NUMSINCARD FROM SIMCCARDSTOCK WHERE CODAJUSTE = @CODIGO UNION ALL " &
+            "SELECT CODPRODUCTO, 'TARJETA', NUMPTY FROM TPYSTOCK WHERE CODAJUSTE = @CODIGO) U INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = U.CODPRODUCTO ORDER BY U.TIPO, U.NUMERO",
+            "@CODIGO", codAjuste)
+        ds.Tables.Add(series.Tables("Series").Copy())
+        Return ds
+    End Function
+
 End Class
 End Namespace

@@ -314,7 +314,7 @@ Partial Public Class AjustesNuevo
         ' below.
         TextBox1.DataBindings.Add(New Binding("Text", dtCodigo, "CODAJUSTE"))
         dtDescripcion.Rows.Clear()
-        dtDescripcion = sentAjustes.DsRecorrerDescripcion(Val(TextBox1.Text), EmpCodigo)
+        dtDescripcion = sentAjustes.DsRecorrerDescripcion(Val(TextBox1.Text), EmpCodigo).Tables(0)
         TextBox2.DataBindings.Add(New Binding("Text", dtDescripcion, "NUMSUCURSAL"))
         TextBox2.DataBindings.Add(New Binding("Tag", dtDescripcion, "CODSUCURSAL"))
         Label1.DataBindings.Add(New Binding("Text", dtDescripcion, "DESSUCURSAL"))

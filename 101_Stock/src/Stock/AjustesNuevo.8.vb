@@ -219,7 +219,7 @@ Partial Public Class AjustesNuevo
             If Val(TextBox9.Tag) = 0 = False Then
                 Dim dt As New DataTable
                 If dt.Rows.Count > 0 Then dt.Rows.Clear()
-                dt = sentAjustes.Productos_Datos(TextBox9.Tag, EmpCodigo, SucCodigo, tipocliente, TextBox6.Tag)
+                dt = sentAjustes.Productos_Datos(TextBox9.Tag, EmpCodigo, SucCodigo, tipocliente, TextBox6.Tag).Tables(0)
                 Call LimpiarDatabinds()
                 Call LimpiarDatabindsMoneda()
                 TextBox10.DataBindings.Add(New Binding("Text", dt, "DESPRODUCTO"))
