@@ -186,4 +186,26 @@ Partial Public Class Funcion
                                 "@VALOR", If(valor, ""), "@EMPRESA", codEmpresa)
     End Function
 
+    ''' <summary>
+    ''' Predeterminado's other rows: those of the company that are not the default (the priority
+    ''' column is not 1), the first by code first, as the wedding list takes its currency.
+    ''' </summary>
+    Public Function NoPredeterminado(ByVal campo_codigo As String, ByVal campo_numero As String, ByVal campo_descripcion As String, ByVal nombre_tabla As String,
+                                     ByVal codigo_empresa As Long, Optional ByVal campo_prioridad As String = "PRIORIDAD") As DataSet
+        Return EnDataSet(Tabla_Parametros("SELECT " & campo_codigo & ", RTRIM(" & campo_numero & ") AS " & campo_numero & ", RTRIM(" & campo_descripcion & ") AS " & campo_descripcion &
+                                          " FROM " & nombre_tabla & " WHERE CODEMPRESA = @EMPRESA AND ISNULL(" & campo_prioridad & ", 0) <> 1 ORDER BY " & campo_codigo, "@EMPRESA", codigo_empresa))
+    End Function
+
+    ''' <summary>The suppliers (sub-agents) that share their hand-held's number (NUMEROTOL) with another, as an open reader.</summary>
+    Public Function VerificaDuplicadosProveedores(ByVal codEmpresa As Long) As SqlDataReader
+        Return Lector("SELECT P.NUMPROVEEDOR, P.APELLIDO, P.NUMEROTOL FROM PROVEEDOR P WHERE P.CODEMPRESA = @EMPRESA AND ISNULL(P.NUMEROTOL, '') <> '' " &
+                      "AND (SELECT COUNT(*) FROM PROVEEDOR D WHERE D.NUMEROTOL = P.NUMEROTOL AND D.CODEMPRESA = P.CODEMPRESA) > 1 ORDER BY P.NUMEROTOL", codEmpresa)
+    End Function
+
+    ''' <summary>The customers whose hand-held's number (NUMEROTOL) a supplier also has, as an open reader.</summary>
+    Public Function VerificaDuplicadosClientes(ByVal codEmpresa As Long) As SqlDataReader
+        Return Lector("SELECT C.NUMCLIENTE, C.APELLIDO, P.NUMPROVEEDOR AS PROVEEDOR FROM CLIENTES C INNER JOIN PROVEEDOR P ON P.NUMEROTOL = C.NUMEROTOL AND P.CODEMPRESA = C.CODEMPRESA " &
+                      "WHERE C.CODEMPRESA = @EMPRESA AND ISNULL(C.NUMEROTOL, '') <> '' ORDER BY C.NUMEROTOL", codEmpresa)
+    End Function
+
 End Class
