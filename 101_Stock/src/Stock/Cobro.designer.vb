@@ -137,6 +137,7 @@ Partial Class Cobro
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        MakeTables()
     End Sub
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -74,10 +74,7 @@ Partial Public Class Compras
 
     ''' <summary>The rates' boxes take the decimals of the company's first currency.</summary>
     Private Sub DecimalCotizacion()
-        Dim decimales As Integer = If(sentFuncion.DecimalPrincipal(EmpCodigo), CANDECIMALESIMPORTE, 0)
-        For Each cotizacion As TxtMoneda.TxtMoneda In {TxtMoneda1, TxtMoneda2, TxtMoneda34, TxtMoneda36}
-            cotizacion.TxtMonedaDecimales = decimales
-        Next
+        DecimalesCotizacion(TxtMoneda1, TxtMoneda2, TxtMoneda34, TxtMoneda36)
     End Sub
 
     ''' <summary>
@@ -86,11 +83,7 @@ Partial Public Class Compras
     ''' follow.
     ''' </summary>
     Private Sub AgregarDetalleFormaPago()
-        If Val(TextBox17.Tag) = 0 OrElse Val(TextBox24.Tag) = 0 OrElse TxtMoneda32.ValorDecimal = 0 Then
-            Mensaje("Ingrese la Forma de Pago, la Moneda y el Importe")
-            TextBox17.Focus()
-            Exit Sub
-        End If
+        If Falta(Val(TextBox17.Tag) = 0 OrElse Val(TextBox24.Tag) = 0 OrElse TxtMoneda32.ValorDecimal = 0, "Ingrese la Forma de Pago, la Moneda y el Importe", TextBox17) Then Exit Sub
         If Not modificarFormaPago Then lineaPago = detFormaPago.Rows.Count + 1
         aceptar = True
         Select Case TextBox17.Text.Trim
@@ -137,13 +130,7 @@ Partial Public Class Compras
 
     ''' <summary>Empties the payment being typed.</summary>
     Private Sub limpiarFormaDePago()
-        For Each caja As TextBox In {TextBox17, TextBox24}
-            caja.Text = ""
-            caja.Tag = 0
-        Next
-        Label60.Text = ""
-        Label55.Text = ""
-        TxtMoneda32.Text = ""
+        Vaciar(TextBox17, TextBox24, Label60, Label55, TxtMoneda32)
         LimpiarCheque()
         LimpiarTarjeta()
         LimpiarNotaCredito()

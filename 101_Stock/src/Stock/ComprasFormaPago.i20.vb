@@ -90,20 +90,11 @@ Partial Public Class ComprasFormaPago
     End Sub
 
     Private Sub LimpiarCheque()
-        For Each caja As TextBox In {TextBox30, TextBox29, TextBox3, TextBox4, TextBox27, TextBox26, TextBox28}
-            caja.Text = ""
-            caja.Tag = 0
-        Next
-        For Each etiqueta As Label In {Label67, Label50, Label5, Label7}
-            etiqueta.Text = ""
-        Next
+        Vaciar(TextBox30, TextBox29, TextBox3, TextBox4, TextBox27, TextBox26, TextBox28, Label67, Label50, Label5, Label7)
     End Sub
 
     Private Sub LimpiarTarjeta()
-        TextBox32.Text = ""
-        TextBox32.Tag = 0
-        TextBox31.Text = ""
-        Label68.Text = ""
+        Vaciar(TextBox32, TextBox31, Label68)
     End Sub
 
     Private Sub LimpiarNotaCredito()
@@ -111,10 +102,7 @@ Partial Public Class ComprasFormaPago
     End Sub
 
     Private Sub LimpiarRetencion()
-        TextBox6.Text = ""
-        TextBox6.Tag = 0
-        TextBox7.Text = ""
-        Label9.Text = ""
+        Vaciar(TextBox6, TextBox7, Label9)
     End Sub
 
     ''' <summary>The payment's amount takes the decimals of its currency (Moneda): none where the currency has none.</summary>
@@ -173,11 +161,7 @@ Partial Public Class ComprasFormaPago
     ''' and the change are worked again as the load works them.
     ''' </summary>
     Private Sub cmdAceptaFormaPago_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdAceptaFormaPago.Click
-        If Val(TextBox5.Tag) = 0 OrElse Val(TextBox24.Tag) = 0 OrElse TxtMoneda32.ValorDecimal = 0 Then
-            Mensaje("Ingrese la Forma de Pago, la Moneda y el Importe", WinPopup1)
-            TextBox5.Focus()
-            Exit Sub
-        End If
+        If Falta(Val(TextBox5.Tag) = 0 OrElse Val(TextBox24.Tag) = 0 OrElse TxtMoneda32.ValorDecimal = 0, "Ingrese la Forma de Pago, la Moneda y el Importe", TextBox5) Then Exit Sub
         CodTipoPago = CLng(TextBox5.Tag)
         TipoPago = TextBox5.Text.Trim
         codmoneda = CLng(TextBox24.Tag)
