@@ -297,5 +297,32 @@ Partial Public Class Informes
         Return Comprobante("", cabecera, lineas, empCodigo, empDescripcion, "", codIngreso, decimales)
     End Function
 
+    ''' <summary>
+    ''' The printed delivery note of that number and voucher (impNotaRemisionACTUAL), as NotaRemision
+    ''' lays a stored note out; the screens name the note by its number, its voucher type and date.
+    ''' </summary>
+    Public Function ImpEntregaMercaderia(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal numero As Object,
+                                         ByVal numComprobante As String, ByVal codComprobante As Object, ByVal fecha As String) As DataSet
+        Return NotaRemision(esquema, codEmpresa, desEmpresa, RemisionPorNumero(numero, codComprobante))
+    End Function
+
+    ''' <summary>
+    ''' The same note printed on the self-printing stamp (impNotaRemisionAutoimpresor), with the stamp,
+    ''' its kind, validity, the copy and the branch and point of issue, as ImpEntregaMercaderiaElectronico
+    ''' prints them.
+    ''' </summary>
+    Public Function ImpEntregaMercaderiaAutoimpresor(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal numero As Object,
+                                                     ByVal numComprobante As String, ByVal codComprobante As Object, ByVal fecha As String, ByVal timbrado As String,
+                                                     ByVal habilitacion As String, ByVal inicioVigencia As String, ByVal finVigencia As String, ByVal copia As Object,
+                                                     ByVal codigo As Long, ByVal sucursalTimbrado As String, ByVal puntoExpedicion As String) As DataSet
+        Return ImpEntregaMercaderiaElectronico(esquema, codEmpresa, desEmpresa, CStr(numero), numComprobante, codComprobante, fecha, timbrado, habilitacion,
+                                               inicioVigencia, finVigencia, CStr(copia), RemisionPorNumero(numero, codComprobante), sucursalTimbrado, puntoExpedicion, 0, 1)
+    End Function
+
+    Private Function RemisionPorNumero(ByVal numero As Object, ByVal codComprobante As Object) As Long
+        Return CLng(Val(Escalar("SELECT MAX(CODREMISION) FROM REMISION WHERE CODEMPRESA = @EMPRESA AND CODCOMPROBANTE = @CODIGO AND NUMREMISION = @NUMERO",
+                                CLng(Val(CStr(If(codComprobante, "")))), "@EMPRESA", CStr(empCodigo), "@NUMERO", CStr(numero))))
+    End Function
+
 End Class
 End Namespace

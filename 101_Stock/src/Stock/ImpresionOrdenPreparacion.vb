@@ -33,6 +33,7 @@ Partial Public Class ImpresionOrdenPreparacion
     '----------------------------------------------------
     Private Timbrado As String
     Private iniciovigencia As String
+    Private HabTimbrado As String
     Private finvigencia As String
 
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
