@@ -324,5 +324,73 @@ Partial Public Class Informes
                                 CLng(Val(CStr(If(codComprobante, "")))), "@EMPRESA", CStr(empCodigo), "@NUMERO", CStr(numero))))
     End Function
 
+    ''' <summary>
+    ''' Estadístico de Ventas por Clientes: the sales in force of the ranges (condition on V, S, CL,
+    ''' CLA, the customer's grouping, Z, VEN, P, PR, F, L and R) summed by customer and branch; numerico
+    ''' 0 orders the customers by name, else by number; bruto 1 sums the gross prices, else the net.
+    ''' </summary>
+    Public Function infEstadisticoVentasCliente(ByVal desProductoDesde As String, ByVal desProductoHasta As String, ByVal producto1 As String, ByVal desFamiliaDesde As String, ByVal desFamiliaHasta As String,
+            ByVal producto2 As String, ByVal desLineaDesde As String, ByVal desLineaHasta As String, ByVal producto3 As String, ByVal desRubroDesde As String, ByVal desRubroHasta As String,
+            ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMoneda As String, ByVal cotizacion As String,
+            ByVal decimales As Integer, ByVal condicion As String, ByVal pagina As Byte, ByVal numerico As Byte, ByVal bruto As Byte, ByVal desClienteDesde As String, ByVal desClienteHasta As String,
+            ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal codClienteAsociado As Object, ByVal desClienteAsociado As String, ByVal desZonaDesde As String,
+            ByVal desZonaHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal desAgrupacionDesde As String, ByVal desAgrupacionHasta As String) As DataSet
+        Return EstadisticoClientes("EstadisticoVentasClientes", False, True, condicion, numerico, bruto, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+                                    "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta, "CLIENTEASOCIADO", desClienteAsociado,
+                                    "PAGINA", CInt(pagina))
+    End Function
+
+    ''' <summary>The same with the products each customer bought.</summary>
+    Public Function infEstadisticoVentasClienteDet(ByVal desProductoDesde As String, ByVal desProductoHasta As String, ByVal producto1 As String, ByVal desFamiliaDesde As String, ByVal desFamiliaHasta As String,
+            ByVal producto2 As String, ByVal desLineaDesde As String, ByVal desLineaHasta As String, ByVal producto3 As String, ByVal desRubroDesde As String, ByVal desRubroHasta As String,
+            ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMoneda As String, ByVal cotizacion As String,
+            ByVal decimales As Integer, ByVal condicion As String, ByVal pagina As Byte, ByVal numerico As Byte, ByVal bruto As Byte, ByVal desClienteDesde As String, ByVal desClienteHasta As String,
+            ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal codClienteAsociado As Object, ByVal desClienteAsociado As String, ByVal desZonaDesde As String,
+            ByVal desZonaHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal desAgrupacionDesde As String, ByVal desAgrupacionHasta As String) As DataSet
+        Return EstadisticoClientes("EstadisticoVentasClientesDet", True, True, condicion, numerico, bruto, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+                                    "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta, "CLIENTEASOCIADO", desClienteAsociado,
+                                    "PAGINA", CInt(pagina))
+    End Function
+
+    ''' <summary>The same summed by customer alone, over all the branches of the range.</summary>
+    Public Function infEstadisticoVentasClienteSinSucursal(ByVal desProductoDesde As String, ByVal desProductoHasta As String, ByVal producto1 As String, ByVal desFamiliaDesde As String, ByVal desFamiliaHasta As String,
+            ByVal producto2 As String, ByVal desLineaDesde As String, ByVal desLineaHasta As String, ByVal producto3 As String, ByVal desRubroDesde As String, ByVal desRubroHasta As String,
+            ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMoneda As String, ByVal cotizacion As String,
+            ByVal decimales As Integer, ByVal condicion As String, ByVal pagina As Byte, ByVal numerico As Byte, ByVal bruto As Byte, ByVal desClienteDesde As String, ByVal desClienteHasta As String,
+            ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal codClienteAsociado As Object, ByVal desClienteAsociado As String, ByVal desZonaDesde As String,
+            ByVal desZonaHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal desAgrupacionDesde As String, ByVal desAgrupacionHasta As String) As DataSet
+        Return EstadisticoClientes("EstadisticoVentasClientesSinSucursal", False, False, condicion, numerico, bruto, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+                                    "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta, "CLIENTEASOCIADO", desClienteAsociado,
+                                    "PAGINA", CInt(pagina))
+    End Function
+
+    ''' <summary>The customers' products over all the branches of the range.</summary>
+    Public Function infEstadisticoVentasClienteSinSucursalDET(ByVal desProductoDesde As String, ByVal desProductoHasta As String, ByVal producto1 As String, ByVal desFamiliaDesde As String, ByVal desFamiliaHasta As String,
+            ByVal producto2 As String, ByVal desLineaDesde As String, ByVal desLineaHasta As String, ByVal producto3 As String, ByVal desRubroDesde As String, ByVal desRubroHasta As String,
+            ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMoneda As String, ByVal cotizacion As String,
+            ByVal decimales As Integer, ByVal condicion As String, ByVal pagina As Byte, ByVal numerico As Byte, ByVal bruto As Byte, ByVal desClienteDesde As String, ByVal desClienteHasta As String,
+            ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal codClienteAsociado As Object, ByVal desClienteAsociado As String, ByVal desZonaDesde As String,
+            ByVal desZonaHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal desAgrupacionDesde As String, ByVal desAgrupacionHasta As String) As DataSet
+        Return EstadisticoClientes("EstadisticoVentasClientesSinSucursalDet", True, False, condicion, numerico, bruto, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+                                    "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta, "CLIENTEASOCIADO", desClienteAsociado,
+                                    "PAGINA", CInt(pagina))
+    End Function
+
+    Private Function EstadisticoClientes(ByVal tabla As String, ByVal porProducto As Boolean, ByVal porSucursal As Boolean, ByVal condicion As String,
+                                         ByVal numerico As Byte, ByVal bruto As Byte, ByVal ParamArray encabezado() As Object) As DataSet
+        Dim grupo As String = If(porSucursal, "S.NUMSUCURSAL, S.DESSUCURSAL, ", "") & "CL.NUMCLIENTE, CL.APELLIDO, CL.NOMBRE" & If(porProducto, ", P.CODIGOBARRA, P.DESPRODUCTO", "")
+        Dim columnas As String = If(porSucursal, "S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ", "") & "RTRIM(CL.NUMCLIENTE) AS NUMCLIENTE, " &
+            "LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE" & If(porProducto, ", RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO", "")
+        Dim precio As String = If(bruto = 1, "D.PRECIOVENTABRUTO", "ISNULL(D.PRECIOVENTANETO, D.PRECIOVENTABRUTO)")
+        Return LlenarInforme(tabla, "SELECT " & columnas & ", SUM(D.CANTIDADVENTA) AS CANTIDAD, SUM(D.CANTIDADVENTA * " & precio & ") AS IMPORTE " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL INNER JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE " &
+            "LEFT JOIN CLIENTEAGRUPACION CLA ON CLA.CODCLIENTEAGRUPACION = CL.CODCLIENTEAGRUPACION LEFT JOIN ZONA Z ON Z.CODZONA = CL.CODZONA " &
+            "LEFT JOIN VENDEDOR VEN ON VEN.CODVENDEDOR = V.CODVENDEDOR LEFT JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = P.CODPROVEEDOR " &
+            "LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) = 0 " & condicion & " GROUP BY " & grupo &
+            " ORDER BY " & If(porSucursal, "S.NUMSUCURSAL, ", "") & If(numerico = 0, "CLIENTE", "NUMCLIENTE"), encabezado)
+    End Function
+
 End Class
 End Namespace

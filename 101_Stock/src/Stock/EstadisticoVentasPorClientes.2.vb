@@ -26,6 +26,8 @@ Partial Class EstadisticoVentasPorClientes
     ''' Filter text built by ArmarCondicion; it holds the result of the last call.
     ''' </summary>
     Dim condicion As String
+    Dim canDecimales As Integer
+    Dim Color1, Color2 As String
 #End Region
 #Region " Metodos "
 #Region "KeyDonw"
