@@ -1,0 +1,47 @@
+Imports System.Data.SqlClient
+Imports Xunit
+
+<CollectionDefinition("i22")>
+Public Class I22Coleccion
+    Implements ICollectionFixture(Of SqlServerFixture)
+End Class
+
+''' <summary>
+''' The inventory rules that the screens E, I and L are the first to call: undoing a partial closing
+''' (Eliminar Cierre de Inventario) and the counts of a branch's inventory opening (Inventario Vital).
+''' </summary>
+<Collection("i22")>
+Public Class InventarioI22Tests
+    Private ReadOnly db As SqlServerFixture
+
+    Public Sub New(ByVal db As SqlServerFixture)
+        Me.db = db
+    End Sub
+
+    Private Function Sql(ByVal texto As String) As Object
+        Using cnn As New SqlConnection(db.ConnectionString)
+            cnn.Open()
+            Return New SqlCommand(texto, cnn).ExecuteScalar()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub EliminarCierreParcialDevuelveElStockDeSusAjustesYReabreElConteo()
+        ' A partial closing of the 2nd of March left the stock at 13: its adjustment added 3 to 10.
+        Sql("INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, CANTIDAD) VALUES (22001, 1, 13), (22002, 1, 4) " &
+            "INSERT INTO AJUSTE (CODAJUSTE, CODEMPRESA, CODSUCURSAL, NUMAJUSTE, FECHAAJUSTE, TIPOAJUSTE, ESTADO) VALUES (22001, 1, 1, 'A1', '2024-03-02', 1, 1), (22002, 1, 1, 'A2', '2024-03-02', 2, 1) " &
+            "INSERT INTO AJUSTEDETALLE (CODAJUSTE, LINEANUMERO, CODPRODUCTO, CANTIDADAJUSTE) VALUES (22001, 1, 22001, 3), (22002, 1, 22002, 1) " &
+            "INSERT INTO INVENTARIO (CODINVENTARIO, CODEMPRESA, CODSUCURSAL, FECHAINVENTARIO, TIPOINVENTARIO, ESTADO) VALUES (22001, 1, 1, '2024-03-02', 0, 1) " &
+            "INSERT INTO INVENTARIODIFERENCIA (CODDIFERENCIA, CODSUCURSAL, CODPRODUCTO, FECHACIERRE, TIPOINVENTARIO) VALUES (22001, 1, 22001, '2024-03-02', 0)")
+        Using New Cultura("es-PY")
+            Assert.True(New QuaneRio.Inventario().EliminarCierreParcial(1, "02/03/2024", "01/01/1900", 1, 1))
+        End Using
+        ' The positive adjustment is taken back, the negative one given back; both are gone.
+        Assert.Equal(10D, CDec(Sql("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 22001")))
+        Assert.Equal(5D, CDec(Sql("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 22002")))
+        Assert.Equal(0, CInt(Sql("SELECT COUNT(*) FROM AJUSTE WHERE CODAJUSTE IN (22001, 22002)")))
+        Assert.Equal(0, CInt(Sql("SELECT ESTADO FROM INVENTARIO WHERE CODINVENTARIO = 22001")))
+        Assert.Equal(0, CInt(Sql("SELECT COUNT(*) FROM INVENTARIODIFERENCIA WHERE CODDIFERENCIA = 22001")))
+    End Sub
+
+End Class
