@@ -36,4 +36,11 @@ Partial Public Class Funcion
         Return ruta
     End Function
 
+    ''' <summary>A column of the row with that value in the searched column, of any company (for tables without one); empty when none.</summary>
+    Public Function Descripcion_Tabla2(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal variable_ingresada As String) As String
+        Dim valor As Object = Consultar("SELECT " & nombre_campo & " AS DESCRIPCION FROM " & nombre_tabla & " WHERE " & campo_buscado & " = @VALOR", If(variable_ingresada, ""))
+        If IsDBNull(valor) OrElse valor Is Nothing Then Return ""
+        Return CStr(valor).Trim
+    End Function
+
 End Class

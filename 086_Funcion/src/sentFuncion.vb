@@ -14,6 +14,10 @@ Public Module sentFuncion
         Return instancia.Descripcion_Tabla2(nombre_campo, nombre_tabla, campo_buscado, variable_ingresada, codigo_empresa)
     End Function
 
+    Public Function Descripcion_Tabla2(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal variable_ingresada As String) As String
+        Return instancia.Descripcion_Tabla2(nombre_campo, nombre_tabla, campo_buscado, variable_ingresada)
+    End Function
+
     Public Function Validar_Tabla(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal variable_ingresada As String, ByVal codigo_empresa As String, Optional ByVal opcion As Object = Nothing) As Long
         Return instancia.Validar_Tabla(nombre_campo, nombre_tabla, campo_buscado, variable_ingresada, codigo_empresa)
     End Function

@@ -392,5 +392,31 @@ Partial Public Class Informes
             " ORDER BY " & If(porSucursal, "S.NUMSUCURSAL, ", "") & If(numerico = 0, "CLIENTE", "NUMCLIENTE"), encabezado)
     End Function
 
+    ''' <summary>
+    ''' The outing sheet of that number printed (Planilla de ExtraMuro): Cabecera holds company,
+    ''' branch, number, date, doctor, technician, city and neighbourhood (Campo1-8); Detalle a row a
+    ''' patient: document, name, telephone and the procedure ordered (Campo1-4).
+    ''' </summary>
+    Public Function ImpExtrasMuros(ByVal numero As Long, ByVal decimales As Integer) As DataSet
+        Return HojaExtraMuro(numero, decimales, "ISNULL(RTRIM(AD.NUMTELEFONO), '') AS Campo3, ISNULL(RTRIM(R.DESPROCEDIMIENTOEXTRAMURO), '') AS Campo4")
+    End Function
+
+    ''' <summary>The services of the day of that sheet (Carga Diaria): its patients with the study and the inter-consultation ordered (Campo3-4).</summary>
+    Public Function ImpServicioDelDia(ByVal numero As Long, ByVal decimales As Integer) As DataSet
+        Return HojaExtraMuro(numero, decimales, "ISNULL(RTRIM(OE.DESORDENESTUDIO), '') AS Campo3, ISNULL(RTRIM(IC.DESINTERCONSULTAS), '') AS Campo4")
+    End Function
+
+    Private Function HojaExtraMuro(ByVal numero As Long, ByVal decimales As Integer, ByVal columnas As String) As DataSet
+        Dim cabecera As String = "SELECT @EMPRESADES AS Campo1, RTRIM(S.DESSUCURSAL) AS Campo2, RTRIM(E.NUMEXTRAMURO) AS Campo3, CONVERT(VARCHAR(10), E.FECHAEXTRAMURO, 103) AS Campo4, " &
+            "ISNULL(RTRIM(M.DESMEDICO), '') AS Campo5, ISNULL(RTRIM(T.DESMEDICO), '') AS Campo6, ISNULL(RTRIM(CI.DESCIUDAD), '') AS Campo7, ISNULL(RTRIM(E.BARRIO), '') AS Campo8 " &
+            "FROM EXTRAMURO E INNER JOIN SUCURSAL S ON S.CODSUCURSAL = E.CODSUCURSAL LEFT JOIN MEDICO M ON M.CODMEDICO = E.CODMEDICO LEFT JOIN MEDICO T ON T.CODMEDICO = E.CODTECNICO " &
+            "LEFT JOIN CIUDAD CI ON CI.CODCIUDAD = E.CODCIUDAD WHERE E.CODEMPRESA = @EMPRESA AND E.NUMEXTRAMURO = CAST(@CODIGO AS VARCHAR(20))"
+        Dim lineas As String = "SELECT RTRIM(AD.NUMCEDULA) AS Campo1, RTRIM(AD.DESCRIPCIONCLIENTE) AS Campo2, " & columnas & " " &
+            "FROM EXTRAMURO E INNER JOIN EXTRAMURODETALLE AD ON AD.CODEXTRAMURO = E.CODEXTRAMURO LEFT JOIN PROCEDIMIENTOEXTRAMURO R ON R.CODPROCEDIMIENTOEXTRAMURO = AD.CODPROCEDIMIENTOEXTRAMURO " &
+            "LEFT JOIN ORDENESTUDIO OE ON OE.CODORDENESTUDIO = AD.CODORDENESTUDIO LEFT JOIN INTERCONSULTAS IC ON IC.CODINTERCONSULTAS = AD.CODINTERCONSULTAS " &
+            "WHERE E.CODEMPRESA = @EMPRESA AND E.NUMEXTRAMURO = CAST(@CODIGO AS VARCHAR(20)) ORDER BY AD.DESCRIPCIONCLIENTE"
+        Return Comprobante("", cabecera, lineas, empCodigo, empDescripcion, "", numero, decimales)
+    End Function
+
 End Class
 End Namespace

@@ -52,6 +52,8 @@ Partial Class ExtraMuro
     Friend WithEvents cmdUltimo As System.Windows.Forms.Button
     Friend WithEvents Button4 As System.Windows.Forms.Button
     Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents TextBox12 As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents cmdModificar As System.Windows.Forms.Button
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
@@ -91,6 +93,8 @@ Partial Class ExtraMuro
         Me.Label51 = New System.Windows.Forms.Label()
         Me.TextBox28 = New System.Windows.Forms.TextBox()
         Me.TextBox11 = New System.Windows.Forms.TextBox()
+        Me.TextBox12 = New System.Windows.Forms.TextBox()
+        Me.Label13 = New System.Windows.Forms.Label()
         Me.TextBox23 = New System.Windows.Forms.TextBox()
         Me.TextBox31 = New System.Windows.Forms.TextBox()
         Me.Label40 = New System.Windows.Forms.Label()
@@ -466,6 +470,19 @@ Partial Class ExtraMuro
         '
         'TextBox11
         '
+        '
+        'TextBox12
+        '
+        Me.TextBox12.Location = New System.Drawing.Point(12, 1540)
+        Me.TextBox12.Name = "TextBox12"
+        Me.TextBox12.Size = New System.Drawing.Size(120, 22)
+        Me.TextBox12.Visible = False
+        '
+        'Label13
+        '
+        Me.Label13.Location = New System.Drawing.Point(142, 1540)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(250, 22)
         Me.TextBox11.Location = New System.Drawing.Point(402, 152)
         Me.TextBox11.Name = "TextBox11"
         Me.TextBox11.Size = New System.Drawing.Size(120, 22)
@@ -1445,6 +1462,8 @@ Partial Class ExtraMuro
         Me.Controls.Add(Me.Label51)
         Me.Controls.Add(Me.TextBox28)
         Me.Controls.Add(Me.TextBox11)
+        Me.Controls.Add(Me.TextBox12)
+        Me.Controls.Add(Me.Label13)
         Me.Controls.Add(Me.TextBox23)
         Me.Controls.Add(Me.TextBox31)
         Me.Controls.Add(Me.Label40)
