@@ -52,20 +52,20 @@ Partial Public Class ExtraMuro
 
     ''' <summary>Browsing: the navigation buttons on, saving off.</summary>
     Sub HabilitarBotones()
-        For Each b As Button In {cmdNuevo, cmdModificar, cmdEliminar, cmdPrimero, cmdAnterior, cmdSiguiente, cmdUltimo, cmdBuscar}
-            b.Enabled = True
-        Next
-        cmdGrabar.Enabled = False
-        cmdCancelar.Enabled = False
+        Botones(False)
     End Sub
 
     ''' <summary>Editing: saving and cancelling on, the navigation off.</summary>
     Sub DeshabilitarBotones()
+        Botones(True)
+    End Sub
+
+    Private Sub Botones(ByVal editando As Boolean)
         For Each b As Button In {cmdNuevo, cmdModificar, cmdEliminar, cmdPrimero, cmdAnterior, cmdSiguiente, cmdUltimo, cmdBuscar}
-            b.Enabled = False
+            b.Enabled = Not editando
         Next
-        cmdGrabar.Enabled = True
-        cmdCancelar.Enabled = True
+        cmdGrabar.Enabled = editando
+        cmdCancelar.Enabled = editando
     End Sub
 
     ''' <summary>A new sheet of the user's branch, dated today.</summary>
