@@ -297,5 +297,126 @@ Partial Public Class Informes
         Return Comprobante("", cabecera, lineas, empCodigo, empDescripcion, "", codIngreso, decimales)
     End Function
 
+    ''' <summary>
+    ''' The printed delivery note of that number and voucher (impNotaRemisionACTUAL), as NotaRemision
+    ''' lays a stored note out; the screens name the note by its number, its voucher type and date.
+    ''' </summary>
+    Public Function ImpEntregaMercaderia(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal numero As Object,
+                                         ByVal numComprobante As String, ByVal codComprobante As Object, ByVal fecha As String) As DataSet
+        Return NotaRemision(esquema, codEmpresa, desEmpresa, RemisionPorNumero(numero, codComprobante))
+    End Function
+
+    ''' <summary>
+    ''' The same note printed on the self-printing stamp (impNotaRemisionAutoimpresor), with the stamp,
+    ''' its kind, validity, the copy and the branch and point of issue, as ImpEntregaMercaderiaElectronico
+    ''' prints them.
+    ''' </summary>
+    Public Function ImpEntregaMercaderiaAutoimpresor(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal numero As Object,
+                                                     ByVal numComprobante As String, ByVal codComprobante As Object, ByVal fecha As String, ByVal timbrado As String,
+                                                     ByVal habilitacion As String, ByVal inicioVigencia As String, ByVal finVigencia As String, ByVal copia As Object,
+                                                     ByVal codigo As Long, ByVal sucursalTimbrado As String, ByVal puntoExpedicion As String) As DataSet
+        Return ImpEntregaMercaderiaElectronico(esquema, codEmpresa, desEmpresa, CStr(numero), numComprobante, codComprobante, fecha, timbrado, habilitacion,
+                                               inicioVigencia, finVigencia, CStr(copia), RemisionPorNumero(numero, codComprobante), sucursalTimbrado, puntoExpedicion, 0, 1)
+    End Function
+
+    Private Function RemisionPorNumero(ByVal numero As Object, ByVal codComprobante As Object) As Long
+        Return CLng(Val(Escalar("SELECT MAX(CODREMISION) FROM REMISION WHERE CODEMPRESA = @EMPRESA AND CODCOMPROBANTE = @CODIGO AND NUMREMISION = @NUMERO",
+                                CLng(Val(CStr(If(codComprobante, "")))), "@EMPRESA", CStr(empCodigo), "@NUMERO", CStr(numero))))
+    End Function
+
+    ''' <summary>
+    ''' Estadístico de Ventas por Clientes: the sales in force of the ranges (condition on V, S, CL,
+    ''' CLA, the customer's grouping, Z, VEN, P, PR, F, L and R) summed by customer and branch; numerico
+    ''' 0 orders the customers by name, else by number; bruto 1 sums the gross prices, else the net.
+    ''' </summary>
+    Public Function infEstadisticoVentasCliente(ByVal desProductoDesde As String, ByVal desProductoHasta As String, ByVal producto1 As String, ByVal desFamiliaDesde As String, ByVal desFamiliaHasta As String,
+            ByVal producto2 As String, ByVal desLineaDesde As String, ByVal desLineaHasta As String, ByVal producto3 As String, ByVal desRubroDesde As String, ByVal desRubroHasta As String,
+            ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMoneda As String, ByVal cotizacion As String,
+            ByVal decimales As Integer, ByVal condicion As String, ByVal pagina As Byte, ByVal numerico As Byte, ByVal bruto As Byte, ByVal desClienteDesde As String, ByVal desClienteHasta As String,
+            ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal codClienteAsociado As Object, ByVal desClienteAsociado As String, ByVal desZonaDesde As String,
+            ByVal desZonaHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal desAgrupacionDesde As String, ByVal desAgrupacionHasta As String) As DataSet
+        Return EstadisticoClientes("EstadisticoVentasClientes", False, True, condicion, numerico, bruto, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+                                    "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta, "CLIENTEASOCIADO", desClienteAsociado,
+                                    "PAGINA", CInt(pagina))
+    End Function
+
+    ''' <summary>The same with the products each customer bought.</summary>
+    Public Function infEstadisticoVentasClienteDet(ByVal desProductoDesde As String, ByVal desProductoHasta As String, ByVal producto1 As String, ByVal desFamiliaDesde As String, ByVal desFamiliaHasta As String,
+            ByVal producto2 As String, ByVal desLineaDesde As String, ByVal desLineaHasta As String, ByVal producto3 As String, ByVal desRubroDesde As String, ByVal desRubroHasta As String,
+            ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMoneda As String, ByVal cotizacion As String,
+            ByVal decimales As Integer, ByVal condicion As String, ByVal pagina As Byte, ByVal numerico As Byte, ByVal bruto As Byte, ByVal desClienteDesde As String, ByVal desClienteHasta As String,
+            ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal codClienteAsociado As Object, ByVal desClienteAsociado As String, ByVal desZonaDesde As String,
+            ByVal desZonaHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal desAgrupacionDesde As String, ByVal desAgrupacionHasta As String) As DataSet
+        Return EstadisticoClientes("EstadisticoVentasClientesDet", True, True, condicion, numerico, bruto, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+                                    "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta, "CLIENTEASOCIADO", desClienteAsociado,
+                                    "PAGINA", CInt(pagina))
+    End Function
+
+    ''' <summary>The same summed by customer alone, over all the branches of the range.</summary>
+    Public Function infEstadisticoVentasClienteSinSucursal(ByVal desProductoDesde As String, ByVal desProductoHasta As String, ByVal producto1 As String, ByVal desFamiliaDesde As String, ByVal desFamiliaHasta As String,
+            ByVal producto2 As String, ByVal desLineaDesde As String, ByVal desLineaHasta As String, ByVal producto3 As String, ByVal desRubroDesde As String, ByVal desRubroHasta As String,
+            ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMoneda As String, ByVal cotizacion As String,
+            ByVal decimales As Integer, ByVal condicion As String, ByVal pagina As Byte, ByVal numerico As Byte, ByVal bruto As Byte, ByVal desClienteDesde As String, ByVal desClienteHasta As String,
+            ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal codClienteAsociado As Object, ByVal desClienteAsociado As String, ByVal desZonaDesde As String,
+            ByVal desZonaHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal desAgrupacionDesde As String, ByVal desAgrupacionHasta As String) As DataSet
+        Return EstadisticoClientes("EstadisticoVentasClientesSinSucursal", False, False, condicion, numerico, bruto, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+                                    "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta, "CLIENTEASOCIADO", desClienteAsociado,
+                                    "PAGINA", CInt(pagina))
+    End Function
+
+    ''' <summary>The customers' products over all the branches of the range.</summary>
+    Public Function infEstadisticoVentasClienteSinSucursalDET(ByVal desProductoDesde As String, ByVal desProductoHasta As String, ByVal producto1 As String, ByVal desFamiliaDesde As String, ByVal desFamiliaHasta As String,
+            ByVal producto2 As String, ByVal desLineaDesde As String, ByVal desLineaHasta As String, ByVal producto3 As String, ByVal desRubroDesde As String, ByVal desRubroHasta As String,
+            ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMoneda As String, ByVal cotizacion As String,
+            ByVal decimales As Integer, ByVal condicion As String, ByVal pagina As Byte, ByVal numerico As Byte, ByVal bruto As Byte, ByVal desClienteDesde As String, ByVal desClienteHasta As String,
+            ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal codClienteAsociado As Object, ByVal desClienteAsociado As String, ByVal desZonaDesde As String,
+            ByVal desZonaHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal desAgrupacionDesde As String, ByVal desAgrupacionHasta As String) As DataSet
+        Return EstadisticoClientes("EstadisticoVentasClientesSinSucursalDet", True, False, condicion, numerico, bruto, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+                                    "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta, "CLIENTEASOCIADO", desClienteAsociado,
+                                    "PAGINA", CInt(pagina))
+    End Function
+
+    Private Function EstadisticoClientes(ByVal tabla As String, ByVal porProducto As Boolean, ByVal porSucursal As Boolean, ByVal condicion As String,
+                                         ByVal numerico As Byte, ByVal bruto As Byte, ByVal ParamArray encabezado() As Object) As DataSet
+        Dim grupo As String = If(porSucursal, "S.NUMSUCURSAL, S.DESSUCURSAL, ", "") & "CL.NUMCLIENTE, CL.APELLIDO, CL.NOMBRE" & If(porProducto, ", P.CODIGOBARRA, P.DESPRODUCTO", "")
+        Dim columnas As String = If(porSucursal, "S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ", "") & "RTRIM(CL.NUMCLIENTE) AS NUMCLIENTE, " &
+            "LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE" & If(porProducto, ", RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO", "")
+        Dim precio As String = If(bruto = 1, "D.PRECIOVENTABRUTO", "ISNULL(D.PRECIOVENTANETO, D.PRECIOVENTABRUTO)")
+        Return LlenarInforme(tabla, "SELECT " & columnas & ", SUM(D.CANTIDADVENTA) AS CANTIDAD, SUM(D.CANTIDADVENTA * " & precio & ") AS IMPORTE " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL INNER JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE " &
+            "LEFT JOIN CLIENTEAGRUPACION CLA ON CLA.CODCLIENTEAGRUPACION = CL.CODCLIENTEAGRUPACION LEFT JOIN ZONA Z ON Z.CODZONA = CL.CODZONA " &
+            "LEFT JOIN VENDEDOR VEN ON VEN.CODVENDEDOR = V.CODVENDEDOR LEFT JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = P.CODPROVEEDOR " &
+            "LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) = 0 " & condicion & " GROUP BY " & grupo &
+            " ORDER BY " & If(porSucursal, "S.NUMSUCURSAL, ", "") & If(numerico = 0, "CLIENTE", "NUMCLIENTE"), encabezado)
+    End Function
+
+    ''' <summary>
+    ''' The outing sheet of that number printed (Planilla de ExtraMuro): Cabecera holds company,
+    ''' branch, number, date, doctor, technician, city and neighbourhood (Campo1-8); Detalle a row a
+    ''' patient: document, name, telephone and the procedure ordered (Campo1-4).
+    ''' </summary>
+    Public Function ImpExtrasMuros(ByVal numero As Long, ByVal decimales As Integer) As DataSet
+        Return HojaExtraMuro(numero, decimales, "ISNULL(RTRIM(AD.NUMTELEFONO), '') AS Campo3, ISNULL(RTRIM(R.DESPROCEDIMIENTOEXTRAMURO), '') AS Campo4")
+    End Function
+
+    ''' <summary>The services of the day of that sheet (Carga Diaria): its patients with the study and the inter-consultation ordered (Campo3-4).</summary>
+    Public Function ImpServicioDelDia(ByVal numero As Long, ByVal decimales As Integer) As DataSet
+        Return HojaExtraMuro(numero, decimales, "ISNULL(RTRIM(OE.DESORDENESTUDIO), '') AS Campo3, ISNULL(RTRIM(IC.DESINTERCONSULTAS), '') AS Campo4")
+    End Function
+
+    Private Function HojaExtraMuro(ByVal numero As Long, ByVal decimales As Integer, ByVal columnas As String) As DataSet
+        Dim cabecera As String = "SELECT @EMPRESADES AS Campo1, RTRIM(S.DESSUCURSAL) AS Campo2, RTRIM(E.NUMEXTRAMURO) AS Campo3, CONVERT(VARCHAR(10), E.FECHAEXTRAMURO, 103) AS Campo4, " &
+            "ISNULL(RTRIM(M.DESMEDICO), '') AS Campo5, ISNULL(RTRIM(T.DESMEDICO), '') AS Campo6, ISNULL(RTRIM(CI.DESCIUDAD), '') AS Campo7, ISNULL(RTRIM(E.BARRIO), '') AS Campo8 " &
+            "FROM EXTRAMURO E INNER JOIN SUCURSAL S ON S.CODSUCURSAL = E.CODSUCURSAL LEFT JOIN MEDICO M ON M.CODMEDICO = E.CODMEDICO LEFT JOIN MEDICO T ON T.CODMEDICO = E.CODTECNICO " &
+            "LEFT JOIN CIUDAD CI ON CI.CODCIUDAD = E.CODCIUDAD WHERE E.CODEMPRESA = @EMPRESA AND E.NUMEXTRAMURO = CAST(@CODIGO AS VARCHAR(20))"
+        Dim lineas As String = "SELECT RTRIM(AD.NUMCEDULA) AS Campo1, RTRIM(AD.DESCRIPCIONCLIENTE) AS Campo2, " & columnas & " " &
+            "FROM EXTRAMURO E INNER JOIN EXTRAMURODETALLE AD ON AD.CODEXTRAMURO = E.CODEXTRAMURO LEFT JOIN PROCEDIMIENTOEXTRAMURO R ON R.CODPROCEDIMIENTOEXTRAMURO = AD.CODPROCEDIMIENTOEXTRAMURO " &
+            "LEFT JOIN ORDENESTUDIO OE ON OE.CODORDENESTUDIO = AD.CODORDENESTUDIO LEFT JOIN INTERCONSULTAS IC ON IC.CODINTERCONSULTAS = AD.CODINTERCONSULTAS " &
+            "WHERE E.CODEMPRESA = @EMPRESA AND E.NUMEXTRAMURO = CAST(@CODIGO AS VARCHAR(20)) ORDER BY AD.DESCRIPCIONCLIENTE"
+        Return Comprobante("", cabecera, lineas, empCodigo, empDescripcion, "", numero, decimales)
+    End Function
+
 End Class
 End Namespace
