@@ -6,6 +6,12 @@ Namespace Stock
 Partial Public Class Ordenfabricacion
     Inherits System.Windows.Forms.Form
 
+    ' The screen's state, as its copy FrmOrdenfabricacion222 keeps it: the gradient's colour names,
+    ' the one-shot reload flag and the tables of the codes, the order shown and the default currency.
+    Private Color1, Color2 As String
+    Private CargarDatos As Boolean
+    Private dtCodigo, dtDescripcion, dtMoneda As DataTable
+
     ''' <summary>
     ''' Any failure while restyling is ignored so resizing never stops the user; the refresh still
     ''' runs.
@@ -49,6 +55,7 @@ Partial Public Class Ordenfabricacion
     ''' Texto creates the tables and key handlers before Nuevo puts the form into new-entry mode.
     ''' </summary>
     Private Sub _Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        MakeTable()
         Texto()
         Nuevo()
 
