@@ -274,5 +274,16 @@ Partial Public Class Informes
         Return ImpTransferencia(esquema, codEmpresa, desEmpresa, codSucursal, desSucursal, codTransferencia, "", "", "", "", "", "", "", "", "", "", "")
     End Function
 
+    ''' <summary>A transfer printed as its remission note: the transfer laid out as ImpTransferencia does, without the transport data.</summary>
+    Public Function ImpTranfereciaTipoRemision(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal numero As Object, ByVal tipoComprobante As String,
+                                               ByVal codComprobante As Long, ByVal fecha As String, ByVal codTransferencia As Long) As DataSet
+        Return ImpTransferencia(esquema, codEmpresa, desEmpresa, 0, "", codTransferencia)
+    End Function
+
+    ''' <summary>The remission note (REMISION) of a transfer between branches, as the delivery notes print (NotaRemision).</summary>
+    Public Function ImpRemisionEntreSucursales(ByVal esquema As String, ByVal codComprobante As Long, ByVal numero As String, ByVal codRemision As Object, ByVal codEmpresa As Long) As DataSet
+        Return NotaRemision(esquema, codEmpresa, Empresa(codEmpresa), CLng(Val(codRemision & "")))
+    End Function
+
 End Class
 End Namespace
