@@ -164,5 +164,92 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Facturas pendientes de cobro (the open instalments of the credit sales) "
+
+    ''' <summary>
+    ''' Consulta de Facturas Pendientes: the instalments with a balance (FC) of the sales (V) of
+    ''' condicion, with their customer (C, city CU, zone Z) and collector (CO: the sale's, else the
+    ''' customer's), by collector and customer; zonaPorCliente groups by the customer's zone first.
+    ''' </summary>
+    Public Function infRangoFacPendientes(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                          ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                          ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                          ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                          ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer,
+                                          ByVal zonaPorCliente As Boolean) As DataSet
+        Return Pendientes("FacPendientes", condicion, If(zonaPorCliente, "NUMZONA, ", "") & "NUMCOBRADOR, NUMCLIENTE, NUMVENTA, CUOTA", orden, fechaDesde, fechaHasta, desCobradorDesde, desCobradorHasta)
+    End Function
+
+    ''' <summary>Facturas Pendientes al Cierre: the same instalments, by collector and customer.</summary>
+    Public Function infRangoFacPendientes_Cierre(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                                 ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                                 ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                                 ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                                 ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return Pendientes("FacPendientesCierre", condicion, "NUMCOBRADOR, NUMCLIENTE, NUMVENTA, CUOTA", orden, fechaDesde, fechaHasta, desCobradorDesde, desCobradorHasta)
+    End Function
+
+    ''' <summary>Facturas Pendientes por Grupo: the instalments of the customers of one RUC (condicion on V and C), by RUC.</summary>
+    Public Function infRangoFacPendientesGrupal(ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                ByVal condicion As String, ByVal orden As String) As DataSet
+        Return Pendientes("FacPendientesGrupal", condicion, "RUC, NUMCLIENTE, NUMVENTA, CUOTA", orden, fechaDesde, fechaHasta, desCobradorDesde, desCobradorHasta)
+    End Function
+
+    ''' <summary>
+    ''' Listado de Facturas Pendientes de Cobro: the instalments by collector, customer and due date;
+    ''' porNumero lists them by the sale's number alone.
+    ''' </summary>
+    Public Function infListadoFacPendCobro(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                           ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                           ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                           ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                           ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer,
+                                           ByVal porNumero As Boolean) As DataSet
+        Return Pendientes("ListadoFacPendCobro", condicion, If(porNumero, "NUMVENTA, CUOTA", "NUMCOBRADOR, NUMCLIENTE, VENCIMIENTO, NUMVENTA, CUOTA"), orden, fechaDesde, fechaHasta, desCobradorDesde, desCobradorHasta)
+    End Function
+
+    ''' <summary>The same listing summed by collector and customer (RESUMIDO).</summary>
+    Public Function infListadoFacPendCobroFechaRes(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                                   ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                                   ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                                   ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                                   ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer,
+                                                   ByVal porNumero As Boolean) As DataSet
+        Return LlenarInforme("ListadoFacPendCobroRes", "SELECT NUMCOBRADOR, DESCOBRADOR, NUMCLIENTE, DESCLIENTE, COUNT(*) AS CUOTAS, SUM(IMPORTECUOTA) AS IMPORTECUOTA, SUM(SALDOCUOTA) AS SALDOCUOTA " &
+            "FROM (" & CuotasPendientes(condicion) & ") X GROUP BY NUMCOBRADOR, DESCOBRADOR, NUMCLIENTE, DESCLIENTE" & Ordenado("NUMCOBRADOR, NUMCLIENTE", orden),
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDECOBRADOR", desCobradorDesde, "HASTACOBRADOR", desCobradorHasta)
+    End Function
+
+    ''' <summary>The same listing by the month of the sale (DEB x Mes; condicion on the sale's date).</summary>
+    Public Function infListadoFacPendCobroFecha(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                                ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                                ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                                ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                                ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer,
+                                                ByVal porNumero As Boolean) As DataSet
+        Return Pendientes("ListadoFacPendCobroFecha", condicion, "MES, NUMCOBRADOR, NUMCLIENTE, NUMVENTA, CUOTA", orden, fechaDesde, fechaHasta, desCobradorDesde, desCobradorHasta)
+    End Function
+
+    Private Function Pendientes(ByVal tabla As String, ByVal condicion As String, ByVal primero As String, ByVal orden As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                ByVal desCobradorDesde As String, ByVal desCobradorHasta As String) As DataSet
+        Return LlenarInforme(tabla, "SELECT * FROM (" & CuotasPendientes(condicion) & ") X" & Ordenado(primero, orden),
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDECOBRADOR", desCobradorDesde, "HASTACOBRADOR", desCobradorHasta)
+    End Function
+
+    ''' <summary>Each instalment with a balance (FC) of a sale V of condicion, its customer C (city CU, zone Z) and collector CO.</summary>
+    Private Shared Function CuotasPendientes(ByVal condicion As String) As String
+        Return "SELECT ISNULL(CO.NUMCOBRADOR, '') AS NUMCOBRADOR, ISNULL(RTRIM(CO.DESCOBRADOR), '') AS DESCOBRADOR, ISNULL(Z.NUMZONA, '') AS NUMZONA, ISNULL(RTRIM(Z.DESZONA), '') AS DESZONA, " &
+            "RTRIM(C.NUMCLIENTE) AS NUMCLIENTE, ISNULL(RTRIM(C.APELLIDO), '') + ' ' + ISNULL(RTRIM(C.NOMBRE), '') AS DESCLIENTE, ISNULL(RTRIM(C.RUC), '') AS RUC, " &
+            "ISNULL(RTRIM(C.DIRECCION), '') AS DIRECCION, ISNULL(RTRIM(C.TELEFONO), '') AS TELEFONO, ISNULL(RTRIM(CU.DESCIUDAD), '') AS DESCIUDAD, RTRIM(V.NUMVENTA) AS NUMVENTA, " &
+            "CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, CONVERT(VARCHAR(7), V.FECHAVENTA, 120) AS MES, FC.CODNUMEROCUOTA AS CUOTA, " &
+            "CONVERT(VARCHAR(10), FC.FECHAVCTO, 103) AS FECHAVCTO, CONVERT(VARCHAR(10), FC.FECHAVCTO, 120) AS VENCIMIENTO, FC.IMPORTECUOTA, FC.SALDOCUOTA, " &
+            "DATEDIFF(DAY, FC.FECHAVCTO, GETDATE()) AS DIASATRASO FROM FACTURACOBRAR FC INNER JOIN VENTAS V ON V.CODVENTA = FC.CODVENTA " &
+            "INNER JOIN CLIENTES C ON C.CODCLIENTE = V.CODCLIENTE LEFT JOIN CIUDAD CU ON CU.CODCIUDAD = C.CODCIUDAD LEFT JOIN ZONA Z ON Z.CODZONA = C.CODZONA " &
+            "LEFT JOIN COBRADOR CO ON CO.CODCOBRADOR = ISNULL(V.CODCOBRADOR, C.CODCOBRADOR) " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(FC.SALDOCUOTA, 0) > 0 AND ISNULL(V.ESTADO, 0) <> 5 " & condicion
+    End Function
+
+#End Region
+
 End Class
 End Namespace
