@@ -251,5 +251,137 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Comisiones (sub-agents, supervisors and sellers) "
+
+    ''' <summary>
+    ''' Comisión de Sub-Agentes: the lines of the commission sheets (COMIBANDETALLE CD) of the
+    ''' sub-agents (P, the supplier whose NUMEROTOL is the line's agent code) of condicion, each with
+    ''' what the agent bought in the ranges of condicioncompra (CO, S) paid as tipoPago names (1 the
+    ''' operator's cards, 2 money orders, 3 top-ups, 4 against receipt, else any), and the commission
+    ''' on it: importeMillon a million, plus importePlus.
+    ''' </summary>
+    Public Function infRangoComisionSubAgente(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                              ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal importeMillon As String, ByVal condicion As String,
+                                              ByVal importePlus As String, ByVal desImporte As String, ByVal condicioncompra As String, ByVal condicioncobro As String,
+                                              ByVal tipoPago As String) As DataSet
+        Return ComisionSubAgente("ComisionSubAgente", desSucursalDesde, desSucursalHasta, fechaDesde, fechaHasta, importeMillon, condicion, importePlus, desImporte, condicioncompra, tipoPago)
+    End Function
+
+    ''' <summary>Control de Comisión de Sub-Agentes: the same lines, for any payment form.</summary>
+    Public Function infRangoComisionSubAgente_Control(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                                      ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal importeMillon As String, ByVal condicion As String,
+                                                      ByVal importePlus As String, ByVal desImporte As String, ByVal condicioncompra As String, ByVal condicioncobro As String) As DataSet
+        Return ComisionSubAgente("ComisionSubAgenteControl", desSucursalDesde, desSucursalHasta, fechaDesde, fechaHasta, importeMillon, condicion, importePlus, desImporte, condicioncompra, "0")
+    End Function
+
+    ''' <summary>
+    ''' Adelantos de Sub-Agentes: the advances (ADELANTOSDETALLE AD; the screen names their operation
+    ''' and sequence CD, as Generar Adelanto does) of the sub-agents (P) of condicion, each with what
+    ''' the agent, as a customer of the same code, bought in the sales of condicionVenta (V, S); tipo
+    ''' 1, 2 and 3 name the state of the operator's cards, the money orders and the top-ups.
+    ''' </summary>
+    Public Function infRangoAdelantoSubAgente(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                              ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicion As String, ByVal condicionVenta As String,
+                                              ByVal tipo As String) As DataSet
+        Dim estado As String = If(tipo = "2", "AD.ESTADOGIROS", If(tipo = "3", "AD.ESTADOMINI", "AD.ESTADO"))
+        Return LlenarInforme("AdelantoSubAgente", "SELECT RTRIM(P.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(AD.AGECOD) AS AGECOD, RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, '')) AS AGENTE, " &
+            "ISNULL(RTRIM(AD.NROZONA), '') AS NROZONA, ISNULL(RTRIM(AD.DESZONA), '') AS DESZONA, AD.CODOPERACION, ISNULL(AD.CODSECUENCIA, 0) AS CODSECUENCIA, " &
+            "CONVERT(VARCHAR(10), AD.FECHAADELANTO, 103) AS FECHAADELANTO, ISNULL(AD.ADELANTO, 0) AS ADELANTO, ISNULL(" & estado & ", 0) AS ESTADO, " &
+            "ISNULL((SELECT SUM(V.TOTALVENTA) FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL INNER JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE " &
+            "WHERE CL.NUMEROTOL = P.NUMEROTOL AND V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condicionVenta & "), 0) AS VENTAS " &
+            "FROM ADELANTOSDETALLE AD INNER JOIN PROVEEDOR P ON P.NUMEROTOL = AD.AGECOD WHERE P.CODEMPRESA = @EMPRESA " & condicion.Replace("CD.", "AD.") &
+            " ORDER BY P.NUMPROVEEDOR, AD.FECHAADELANTO",
+            "TIPO", tipo, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+    ''' <summary>
+    ''' Comisión de Supervisores: the units that each seller (V) sold in the sales (VE, branch S) of
+    ''' condicion, less those of its returns in condicionDevolucion, paid importe a unit.
+    ''' </summary>
+    Public Function infComisionSupervisor(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                          ByVal vendedorDesde As String, ByVal vendedorHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                          ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal importe As String, ByVal condicion As String,
+                                          ByVal condicionDevolucion As String) As DataSet
+        Return VentasPorVendedor("ComisionSupervisor", "(SELECT SUM(D.CANTIDADVENTA) FROM VENTASDETALLE D WHERE D.CODVENTA = VE.CODVENTA)",
+            "(SELECT SUM(DD.CANTIDADDEVUELTA) FROM DEVOLUCIONDETALLE DD WHERE DD.CODDEVOLUCION = VE.CODDEVOLUCION)", "0",
+            "(SUM(VENDIDO) - SUM(DEVUELTO)) * @IMPORTE", condicion, condicionDevolucion, importe, "0", fechaDesde, fechaHasta, desSucursalDesde, desSucursalHasta, desVendedorDesde, desVendedorHasta)
+    End Function
+
+    ''' <summary>
+    ''' Comisión de Vendedores Desarrolladores: the SIM cards (SIMCCARDSTOCK) and handsets
+    ''' (EQUIPOSSTOCK) that each seller sold in the sales of condicion, less the SIM cards of the sales
+    ''' returned in condicionDevolucion, paid importeSim and importeEquipo each.
+    ''' </summary>
+    Public Function infComisionVendedorDesarrollador(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                                     ByVal vendedorDesde As String, ByVal vendedorHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                                     ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal importeSim As String, ByVal condicion As String,
+                                                     ByVal condicionDevolucion As String, ByVal importeEquipo As String) As DataSet
+        Const sims As String = "(SELECT COUNT(*) FROM SIMCCARDSTOCK SC WHERE SC.CODVENTA = VE.CODVENTA)"
+        Const equipos As String = "(SELECT COUNT(*) FROM EQUIPOSSTOCK EQ WHERE EQ.CODVENTA = VE.CODVENTA)"
+        Return VentasPorVendedor("ComisionSupervisor", sims, sims, equipos, "(SUM(VENDIDO) - SUM(DEVUELTO)) * @IMPORTE + SUM(EQUIPOS) * @IMPORTE2", condicion, condicionDevolucion,
+            importeSim, importeEquipo, fechaDesde, fechaHasta, desSucursalDesde, desSucursalHasta, desVendedorDesde, desVendedorHasta)
+    End Function
+
+    ''' <summary>
+    ''' Comisión de Vendedores por Tarjetas: each sale (VE) of the sellers (V) and branches (S) of
+    ''' condicion, with the seller's commission on it: importeMillon a million, plus importePlus.
+    ''' </summary>
+    Public Function infComisionVendedorTarjeta(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                               ByVal vendedorDesde As String, ByVal vendedorHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                               ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal importeMillon As String, ByVal condicion As String,
+                                               ByVal importePlus As String, ByVal desImporte As String) As DataSet
+        Return LlenarInforme("ComisionVendedorTarjeta", "SELECT V.NUMVENDEDOR, RTRIM(V.DESVENDEDOR) AS DESVENDEDOR, S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
+            "RTRIM(VE.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), VE.FECHAVENTA, 103) AS FECHAVENTA, ISNULL(VE.TOTALVENTA, 0) AS TOTAL, " &
+            "ROUND(ISNULL(VE.TOTALVENTA, 0) * @MILLON / 1000000, 0) AS COMISION, @PLUS AS PLUS, @DESPLUS AS DESPLUS " &
+            "FROM VENTAS VE INNER JOIN SUCURSAL S ON S.CODSUCURSAL = VE.CODSUCURSAL INNER JOIN VENDEDOR V ON V.CODVENDEDOR = VE.CODVENDEDOR " &
+            "WHERE VE.CODEMPRESA = @EMPRESA AND ISNULL(VE.ESTADO, 0) <> 5 " & condicion & " ORDER BY V.NUMVENDEDOR, VE.FECHAVENTA",
+            "@MILLON", Val(importeMillon), "@PLUS", Val(importePlus), "@DESPLUS", desImporte, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta,
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+    ''' <summary>
+    ''' What each seller (V) sold in the sales (VE, branch S) of condicion and had returned in the
+    ''' returns (DEVOLUCION, also VE) of condicionDevolucion, a document's share given by vendido,
+    ''' devuelto and equipos (expressions on VE),
+    ''' with the commission that comision reckons on VENDIDO, DEVUELTO and EQUIPOS.
+    ''' </summary>
+    Private Function VentasPorVendedor(ByVal tabla As String, ByVal vendido As String, ByVal devuelto As String, ByVal equipos As String, ByVal comision As String,
+                                       ByVal condicion As String, ByVal condicionDevolucion As String, ByVal importe As String, ByVal importe2 As String,
+                                       ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                       ByVal desVendedorDesde As String, ByVal desVendedorHasta As String) As DataSet
+        Const ventas As String = "FROM VENTAS VE INNER JOIN SUCURSAL S ON S.CODSUCURSAL = VE.CODSUCURSAL INNER JOIN VENDEDOR V ON V.CODVENDEDOR = VE.CODVENDEDOR " &
+            "WHERE VE.CODEMPRESA = @EMPRESA AND ISNULL(VE.ESTADO, 0) <> 5 "
+        Return LlenarInforme(tabla, "SELECT NUMVENDEDOR, DESVENDEDOR, SUM(VENDIDO) AS VENDIDO, SUM(DEVUELTO) AS DEVUELTO, SUM(VENDIDO) - SUM(DEVUELTO) AS NETO, SUM(EQUIPOS) AS EQUIPOS, " &
+            comision & " AS COMISION FROM (SELECT V.NUMVENDEDOR, RTRIM(V.DESVENDEDOR) AS DESVENDEDOR, ISNULL(" & vendido & ", 0) AS VENDIDO, 0 AS DEVUELTO, ISNULL(" & equipos & ", 0) AS EQUIPOS " &
+            ventas & condicion & " UNION ALL SELECT V.NUMVENDEDOR, RTRIM(V.DESVENDEDOR), 0, ISNULL(" & devuelto & ", 0), 0 " & ventas.Replace("FROM VENTAS VE", "FROM DEVOLUCION VE") & condicionDevolucion &
+            ") X GROUP BY NUMVENDEDOR, DESVENDEDOR ORDER BY NUMVENDEDOR",
+            "@IMPORTE", Val(importe), "@IMPORTE2", Val(importe2), "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+            "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+    Private Function ComisionSubAgente(ByVal tabla As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                       ByVal importeMillon As String, ByVal condicion As String, ByVal importePlus As String, ByVal desImporte As String,
+                                       ByVal condicioncompra As String, ByVal tipoPago As String) As DataSet
+        Dim pago As String = ""
+        Select Case tipoPago
+            Case "1" : pago = "AND CF.CODTIPOPAGO = 10 "
+            Case "2" : pago = "AND CF.CODTIPOPAGO = 24 "
+            Case "3" : pago = "AND CF.CODTIPOPAGO = 38 "
+            Case "4" : pago = "AND CF.CODTIPOPAGO IN (2, 16) "
+        End Select
+        Dim compras As String = "ISNULL((SELECT SUM(CO.TOTALCOMPRA) FROM COMPRAS CO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = CO.CODSUCURSAL " &
+            "WHERE CO.NUMEROTOL = P.NUMEROTOL AND CO.CODEMPRESA = @EMPRESA AND EXISTS (SELECT 1 FROM COMPRASFORMAPAGO CF WHERE CF.CODCOMPRA = CO.CODCOMPRA " & pago & ") " &
+            condicioncompra & "), 0)"
+        Return LlenarInforme(tabla, "SELECT RTRIM(P.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(CD.AGECOD) AS AGECOD, RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, '')) AS AGENTE, " &
+            "ISNULL(RTRIM(CD.SUPERVISOR), '') AS SUPERVISOR, CD.CODOPERACION, ISNULL(CD.CODSECUENCIA, 0) AS CODSECUENCIA, ISNULL(CD.COMISION, 0) AS COMISIONPLANILLA, " &
+            "ISNULL(CD.APAGAR, 0) AS APAGAR, ISNULL(CD.ESTADO, 0) AS ESTADO, " & compras & " AS COMPRAS, ROUND(" & compras & " * @MILLON / 1000000, 0) + @PLUS AS COMISION, " &
+            "@MILLON AS IMPORTEMILLON, @PLUS AS PLUS, @DESPLUS AS DESPLUS FROM COMIBANDETALLE CD INNER JOIN PROVEEDOR P ON P.NUMEROTOL = CD.AGECOD " &
+            "WHERE P.CODEMPRESA = @EMPRESA " & condicion & " ORDER BY P.NUMPROVEEDOR, CD.CODOPERACION",
+            "@MILLON", Val(importeMillon), "@PLUS", Val(importePlus), "@DESPLUS", desImporte, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta,
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace

@@ -698,14 +698,14 @@ Partial Public Class RangoAdelantoSubAgente
     Private Sub Fuente()
 
         If textbox20.Checked = False Then
-            textbox20.Font = New System.Drawing.Font("Microsoft Sans Serif", (TAMANO1 + 0.25), System.Drawing.FontStyle.Strikeout)
+            textbox20.Font = New System.Drawing.Font("Microsoft Sans Serif", CSng(TAMANO1 + 0.25), System.Drawing.FontStyle.Strikeout)
         Else
-            textbox20.Font = New System.Drawing.Font("Microsoft Sans Serif", (TAMANO1 + 0.25), System.Drawing.FontStyle.Regular)
+            textbox20.Font = New System.Drawing.Font("Microsoft Sans Serif", CSng(TAMANO1 + 0.25), System.Drawing.FontStyle.Regular)
         End If
         If textbox21.Checked = False Then
-            textbox21.Font = New System.Drawing.Font("Microsoft Sans Serif", (TAMANO1 + 0.25), System.Drawing.FontStyle.Strikeout)
+            textbox21.Font = New System.Drawing.Font("Microsoft Sans Serif", CSng(TAMANO1 + 0.25), System.Drawing.FontStyle.Strikeout)
         Else
-            textbox21.Font = New System.Drawing.Font("Microsoft Sans Serif", (TAMANO1 + 0.25), System.Drawing.FontStyle.Regular)
+            textbox21.Font = New System.Drawing.Font("Microsoft Sans Serif", CSng(TAMANO1 + 0.25), System.Drawing.FontStyle.Regular)
         End If
     End Sub
 
