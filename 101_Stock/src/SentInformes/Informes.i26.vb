@@ -1,0 +1,387 @@
+Imports System.Data.SqlClient
+
+Namespace SentInformes
+''' <summary>
+''' The reports of the screens whose names begin with R (the Rango* listings, the reprints, the
+''' replenishment): the rows for the company of the session, filtered by the conditions that each
+''' screen builds (SQL fragments that begin with AND, on the aliases named in each query). The
+''' screen's texts are the report's header columns.
+''' </summary>
+Partial Public Class Informes
+
+#Region " Control de carga y cobranzas (the customers' sales and receipts by collector branch) "
+
+    ''' <summary>
+    ''' Control de Carga Mensual, Diaria and Mensual Total: the sales of the ranges (condicion on V,
+    ''' the customer's city CU and the collectors' branch SCO) by customer, with their seller, zone,
+    ''' customer group, type and city, which the screen groups by (tipo) and orders by (orden, on
+    ''' those columns and ORDENCLIENTE, NOMBRE, DESCLIENTE). titulo names the listing.
+    ''' </summary>
+    Public Function infControlCargaMensual(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                           ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                           ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                           ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                           ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer,
+                                           ByVal titulo As String) As DataSet
+        Return LlenarInforme("ControlCargaMensual", "SELECT " & SucursalDeCobro & ClienteDeCarga() & ", RTRIM(V.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, " &
+            "ROUND(ISNULL(V.TOTALVENTA, 0), @DECIMALES) AS TOTAL, ISNULL((SELECT SUM(FC.SALDOCUOTA) FROM FACTURACOBRAR FC WHERE FC.CODVENTA = V.CODVENTA), 0) AS SALDO " &
+            "FROM VENTAS V INNER JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE " & JoinSucursalDeCobro & JoinsDeCarga() & "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condicion &
+            Ordenado("NUMSUCURSALCOB", orden & If(orden = "", "", ", ") & "FECHAVENTA"),
+            "@DECIMALES", decimales, "TIPO", tipo, "TITULO", titulo, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta,
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDECOBRADOR", desCobradorDesde, "HASTACOBRADOR", desCobradorHasta,
+            "DESDETIPO", desTipoDesde, "HASTATIPO", desTipoHasta, "DESDEZONA", desZonaDesde, "HASTAZONA", desZonaHasta, "DESDERUBRO", desRubroDesde, "HASTARUBRO", desRubroHasta,
+            "DESDELISTA", desListaDesde, "HASTALISTA", desListaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Control de Carga Faltante: the customers of the cities of condicion that bought nothing in its
+    ''' dates (and collectors' branches), with the last day they bought.
+    ''' </summary>
+    Public Function infControlCargaFaltante(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                            ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                            ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                            ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                            ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer,
+                                            ByVal titulo As String) As DataSet
+        Dim ciudad As String = "", ventas As String = ""
+        For Each parte As String In Global.System.Text.RegularExpressions.Regex.Split(condicion, "(?=AND )")
+            If parte.Contains("CU.") Then ciudad &= parte & " " Else ventas &= parte & " "
+        Next
+        Return LlenarInforme("ControlCargaFaltante", "SELECT " & ClienteDeCarga() &
+            ", ISNULL((SELECT CONVERT(VARCHAR(10), MAX(V.FECHAVENTA), 103) FROM VENTAS V WHERE V.CODCLIENTE = CL.CODCLIENTE), '') AS ULTIMAVENTA " &
+            "FROM CLIENTES CL " & JoinsDeCarga() &
+            "WHERE CL.CODEMPRESA = @EMPRESA " & ciudad & "AND NOT EXISTS (SELECT 1 FROM VENTAS V " & JoinSucursalDeCobro &
+            "WHERE V.CODCLIENTE = CL.CODCLIENTE AND ISNULL(V.ESTADO, 0) <> 5 " & ventas & ")" & Ordenado("ORDENCLIENTE", orden),
+            "TIPO", tipo, "TITULO", titulo, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+            "DESDEZONA", desZonaDesde, "HASTAZONA", desZonaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Control de Carga Mensual Cobrado: the sales of condicion with what the receipts of
+    ''' condicion2 (COB, the same cities and branches) applied to them, and what is still owed.
+    ''' </summary>
+    Public Function infControlCargaMensualCobrado(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                  ByVal moneda As Integer, ByVal condicion As String, ByVal condicion2 As String, ByVal orden As String,
+                                                  ByVal decimales As Integer, ByVal tipo As Integer, ByVal titulo As String) As DataSet
+        Return VentasCobradas("ControlCargaMensualCobrado", desSucursalDesde, desSucursalHasta, fechaDesde, fechaHasta, condicion, condicion2, orden, decimales, tipo, titulo)
+    End Function
+
+    ''' <summary>
+    ''' Cobranzas de Meses Anteriores: the sales of the months before the first date (condicion) and
+    ''' what the receipts of the dates (condicion2) applied to them.
+    ''' </summary>
+    Public Function infCobranzasMesAnterior(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                            ByVal moneda As Integer, ByVal condicion As String, ByVal condicion2 As String, ByVal orden As String,
+                                            ByVal decimales As Integer, ByVal tipo As Integer, ByVal titulo As String) As DataSet
+        Return VentasCobradas("CobranzasMesAnterior", desSucursalDesde, desSucursalHasta, fechaDesde, fechaHasta, condicion, condicion2, orden, decimales, tipo, titulo)
+    End Function
+
+    ''' <summary>
+    ''' Consulta de Cobranzas del Mes: the receipts (CO, with their collector) of the ranges; tipo 0
+    ''' one row a receipt, 3 only the invoices they paid, 4 the receipts that paid none, else each
+    ''' receipt with the documents it paid.
+    ''' </summary>
+    Public Function infConsultaCobranzasMes(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                            ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                            ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                            ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                            ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return Cobranzas("ConsultaCobranzasMes", condicion, orden, tipo, fechaDesde, fechaHasta, desCobradorDesde, desCobradorHasta)
+    End Function
+
+    ''' <summary>Listado de Cobranzas del Mes: the receipts of the dates (and the customers' city CI) with the invoices they paid.</summary>
+    Public Function infListadoCobranzasMes(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                           ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                           ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                           ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                           ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return Cobranzas("ListadoCobranzasMes", condicion, orden, 1, fechaDesde, fechaHasta, desCobradorDesde, desCobradorHasta)
+    End Function
+
+    ''' <summary>Listado de Cobranzas del Mes por Cobrador: the same receipts, by collector first.</summary>
+    Public Function infListadoCobranzasMesCobrador(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                                   ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                                   ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                                   ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                                   ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return Cobranzas("ListadoCobranzasMesCobrador", condicion, "NUMCOBRADOR" & If(orden = "", "", ", " & orden), 1, fechaDesde, fechaHasta, desCobradorDesde, desCobradorHasta)
+    End Function
+
+    '''<summary>The collectors' branch of a sale V (SCO), first of the load listings' columns.</summary>
+    Private Const SucursalDeCobro As String = "ISNULL(SCO.NUMSUCURSALCOB, '') AS NUMSUCURSALCOB, ISNULL(RTRIM(SCO.DESSUCURSALCOB), '') AS DESSUCURSALCOB, "
+    Private Const JoinSucursalDeCobro As String = "LEFT JOIN SUCURSAL_COB SCO ON SCO.CODSUCURSALCOB = V.CODSUCCOBRADOR "
+
+    ''' <summary>The customer columns of the load listings: the groups the screens choose (tipo) and the orders they name.</summary>
+    Private Shared Function ClienteDeCarga() As String
+        Return "RTRIM(CL.NUMCLIENTE) AS NUMCLIENTE, " &
+            "RIGHT(REPLICATE('0', 20) + RTRIM(CL.NUMCLIENTE), 20) AS ORDENCLIENTE, ISNULL(RTRIM(CL.NOMBRE), '') AS NOMBRE, " &
+            "ISNULL(RTRIM(CL.APELLIDO), '') + ' ' + ISNULL(RTRIM(CL.NOMBRE), '') AS DESCLIENTE, ISNULL(RTRIM(CL.RUC), '') AS RUC, ISNULL(RTRIM(CL.DIRECCION), '') AS DIRECCION, " &
+            "ISNULL(VE.NUMVENDEDOR, '') AS NUMVENDEDOR, ISNULL(RTRIM(VE.DESVENDEDOR), '') AS DESVENDEDOR, ISNULL(Z.NUMZONA, '') AS NUMZONA, ISNULL(RTRIM(Z.DESZONA), '') AS DESZONA, " &
+            "ISNULL(RC.NUMRUBROCLIENTE, '') AS NUMRUBROCLIENTE, ISNULL(RTRIM(RC.DESRUBROCLIENTE), '') AS DESRUBROCLIENTE, ISNULL(TC.NUMTIPOCLIENTE, '') AS NUMTIPOCLIENTE, " &
+            "ISNULL(RTRIM(TC.DESTIPOCLIENTE), '') AS DESTIPOCLIENTE, ISNULL(CU.NUMCIUDAD, '') AS NUMCIUDAD, ISNULL(RTRIM(CU.DESCIUDAD), '') AS DESCIUDAD"
+    End Function
+
+    ''' <summary>The joins of ClienteDeCarga from the customer CL.</summary>
+    Private Shared Function JoinsDeCarga() As String
+        Return "LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = CL.CODVENDEDOR " &
+            "LEFT JOIN ZONA Z ON Z.CODZONA = CL.CODZONA LEFT JOIN RUBROCLIENTE RC ON RC.CODRUBROCLIENTE = CL.CODRUBROCLIENTE " &
+            "LEFT JOIN TIPOCLIENTE TC ON TC.CODTIPOCLIENTE = CL.CODTIPOCLIENTE LEFT JOIN CIUDAD CU ON CU.CODCIUDAD = CL.CODCIUDAD "
+    End Function
+
+    ''' <summary>The sales of condicion with what the receipts of condicion2 (COB) applied to each, and their balance.</summary>
+    Private Function VentasCobradas(ByVal tabla As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                    ByVal condicion As String, ByVal condicion2 As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer, ByVal titulo As String) As DataSet
+        Dim desde As String = "FROM VENTAS V INNER JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE " & JoinSucursalDeCobro & JoinsDeCarga() & "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 "
+        Return LlenarInforme(tabla, "SELECT * FROM (SELECT " & SucursalDeCobro & ClienteDeCarga() & ", RTRIM(V.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, " &
+            "ROUND(ISNULL(V.TOTALVENTA, 0), @DECIMALES) AS TOTAL, ISNULL((SELECT SUM(FA.IMPORTE) FROM FACTURAAFECTADA FA INNER JOIN COBRANZAS COB ON COB.CODCOBRANZA = FA.CODCOBRANZA " &
+            "WHERE FA.CODVENTA = V.CODVENTA " & condicion2 & "), 0) AS COBRADO, " &
+            "ISNULL((SELECT SUM(FC.SALDOCUOTA) FROM FACTURACOBRAR FC WHERE FC.CODVENTA = V.CODVENTA), 0) AS SALDO " &
+            desde & condicion & ") X" & Ordenado("NUMSUCURSALCOB, NUMCLIENTE", orden.Trim.TrimEnd(","c)),
+            "@DECIMALES", decimales, "TIPO", tipo, "TITULO", titulo, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+    ''' <summary>
+    ''' The receipts (CO: COBRANZAS with the collector's number, name and branch) of condicion, with
+    ''' the customer (CL, city CI) and the invoices (V) they paid; tipo as infConsultaCobranzasMes.
+    ''' </summary>
+    Private Function Cobranzas(ByVal tabla As String, ByVal condicion As String, ByVal orden As String, ByVal tipo As Integer, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                               ByVal desCobradorDesde As String, ByVal desCobradorHasta As String) As DataSet
+        Dim recibo As String = "CO.NUMCOBRADOR, CO.DESCOBRADOR, RTRIM(CO.NUMCOMPROBANTE) AS RECIBO, CONVERT(VARCHAR(10), CO.FECHACOBRO, 103) AS FECHACOBRO, CO.IMPORTECOBRO, " &
+            "RTRIM(CL.NUMCLIENTE) AS NUMCLIENTE, ISNULL(RTRIM(CL.APELLIDO), '') + ' ' + ISNULL(RTRIM(CL.NOMBRE), '') AS DESCLIENTE, ISNULL(RTRIM(CI.DESCIUDAD), '') AS DESCIUDAD"
+        Dim desde As String = "FROM (SELECT COB.*, ISNULL(C.NUMCOBRADOR, '') AS NUMCOBRADOR, ISNULL(RTRIM(C.DESCOBRADOR), '') AS DESCOBRADOR FROM COBRANZAS COB " &
+            "LEFT JOIN COBRADOR C ON C.CODCOBRADOR = COB.CODCOBRADOR) CO LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = CO.CODCLIENTE LEFT JOIN CIUDAD CI ON CI.CODCIUDAD = CL.CODCIUDAD " &
+            If(tipo = 3, "INNER", "LEFT") & " JOIN FACTURAAFECTADA FA ON FA.CODCOBRANZA = CO.CODCOBRANZA LEFT JOIN VENTAS V ON V.CODVENTA = FA.CODVENTA " &
+            "WHERE CO.CODEMPRESA = @EMPRESA " & If(tipo = 4, "AND FA.CODCOBRANZA IS NULL ", "") & condicion
+        Dim consulta As String
+        If tipo = 0 OrElse tipo = 4 Then
+            consulta = "SELECT DISTINCT " & recibo & " " & desde
+        Else
+            consulta = "SELECT " & recibo & ", ISNULL(RTRIM(V.NUMVENTA), '') AS NUMVENTA, ISNULL(CONVERT(VARCHAR(10), V.FECHAVENTA, 103), '') AS FECHAVENTA, ISNULL(FA.IMPORTE, 0) AS IMPORTE " & desde
+        End If
+        Return LlenarInforme(tabla, "SELECT * FROM (" & consulta & ") X" & Ordenado("FECHACOBRO, RECIBO", orden),
+            "TIPO", tipo, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDECOBRADOR", desCobradorDesde, "HASTACOBRADOR", desCobradorHasta)
+    End Function
+
+#End Region
+
+#Region " Facturas pendientes de cobro (the open instalments of the credit sales) "
+
+    ''' <summary>
+    ''' Consulta de Facturas Pendientes: the instalments with a balance (FC) of the sales (V) of
+    ''' condicion, with their customer (C, city CU, zone Z) and collector (CO: the sale's, else the
+    ''' customer's), by collector and customer; zonaPorCliente groups by the customer's zone first.
+    ''' </summary>
+    Public Function infRangoFacPendientes(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                          ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                          ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                          ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                          ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer,
+                                          ByVal zonaPorCliente As Boolean) As DataSet
+        Return Pendientes("FacPendientes", condicion, If(zonaPorCliente, "NUMZONA, ", "") & "NUMCOBRADOR, NUMCLIENTE, NUMVENTA, CUOTA", orden, fechaDesde, fechaHasta, desCobradorDesde, desCobradorHasta)
+    End Function
+
+    ''' <summary>Facturas Pendientes al Cierre: the same instalments, by collector and customer.</summary>
+    Public Function infRangoFacPendientes_Cierre(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                                 ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                                 ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                                 ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                                 ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return Pendientes("FacPendientesCierre", condicion, "NUMCOBRADOR, NUMCLIENTE, NUMVENTA, CUOTA", orden, fechaDesde, fechaHasta, desCobradorDesde, desCobradorHasta)
+    End Function
+
+    ''' <summary>Facturas Pendientes por Grupo: the instalments of the customers of one RUC (condicion on V and C), by RUC.</summary>
+    Public Function infRangoFacPendientesGrupal(ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                ByVal condicion As String, ByVal orden As String) As DataSet
+        Return Pendientes("FacPendientesGrupal", condicion, "RUC, NUMCLIENTE, NUMVENTA, CUOTA", orden, fechaDesde, fechaHasta, desCobradorDesde, desCobradorHasta)
+    End Function
+
+    ''' <summary>
+    ''' Listado de Facturas Pendientes de Cobro: the instalments by collector, customer and due date;
+    ''' porNumero lists them by the sale's number alone.
+    ''' </summary>
+    Public Function infListadoFacPendCobro(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                           ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                           ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                           ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                           ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer,
+                                           ByVal porNumero As Boolean) As DataSet
+        Return Pendientes("ListadoFacPendCobro", condicion, If(porNumero, "NUMVENTA, CUOTA", "NUMCOBRADOR, NUMCLIENTE, VENCIMIENTO, NUMVENTA, CUOTA"), orden, fechaDesde, fechaHasta, desCobradorDesde, desCobradorHasta)
+    End Function
+
+    ''' <summary>The same listing summed by collector and customer (RESUMIDO).</summary>
+    Public Function infListadoFacPendCobroFechaRes(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                                   ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                                   ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                                   ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                                   ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer,
+                                                   ByVal porNumero As Boolean) As DataSet
+        Return LlenarInforme("ListadoFacPendCobroRes", "SELECT NUMCOBRADOR, DESCOBRADOR, NUMCLIENTE, DESCLIENTE, COUNT(*) AS CUOTAS, SUM(IMPORTECUOTA) AS IMPORTECUOTA, SUM(SALDOCUOTA) AS SALDOCUOTA " &
+            "FROM (" & CuotasPendientes(condicion) & ") X GROUP BY NUMCOBRADOR, DESCOBRADOR, NUMCLIENTE, DESCLIENTE" & Ordenado("NUMCOBRADOR, NUMCLIENTE", orden),
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDECOBRADOR", desCobradorDesde, "HASTACOBRADOR", desCobradorHasta)
+    End Function
+
+    ''' <summary>The same listing by the month of the sale (DEB x Mes; condicion on the sale's date).</summary>
+    Public Function infListadoFacPendCobroFecha(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                                ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                                ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                                ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                                ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer,
+                                                ByVal porNumero As Boolean) As DataSet
+        Return Pendientes("ListadoFacPendCobroFecha", condicion, "MES, NUMCOBRADOR, NUMCLIENTE, NUMVENTA, CUOTA", orden, fechaDesde, fechaHasta, desCobradorDesde, desCobradorHasta)
+    End Function
+
+    Private Function Pendientes(ByVal tabla As String, ByVal condicion As String, ByVal primero As String, ByVal orden As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                ByVal desCobradorDesde As String, ByVal desCobradorHasta As String) As DataSet
+        Return LlenarInforme(tabla, "SELECT * FROM (" & CuotasPendientes(condicion) & ") X" & Ordenado(primero, orden),
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDECOBRADOR", desCobradorDesde, "HASTACOBRADOR", desCobradorHasta)
+    End Function
+
+    ''' <summary>Each instalment with a balance (FC) of a sale V of condicion, its customer C (city CU, zone Z) and collector CO.</summary>
+    Private Shared Function CuotasPendientes(ByVal condicion As String) As String
+        Return "SELECT ISNULL(CO.NUMCOBRADOR, '') AS NUMCOBRADOR, ISNULL(RTRIM(CO.DESCOBRADOR), '') AS DESCOBRADOR, ISNULL(Z.NUMZONA, '') AS NUMZONA, ISNULL(RTRIM(Z.DESZONA), '') AS DESZONA, " &
+            "RTRIM(C.NUMCLIENTE) AS NUMCLIENTE, ISNULL(RTRIM(C.APELLIDO), '') + ' ' + ISNULL(RTRIM(C.NOMBRE), '') AS DESCLIENTE, ISNULL(RTRIM(C.RUC), '') AS RUC, " &
+            "ISNULL(RTRIM(C.DIRECCION), '') AS DIRECCION, ISNULL(RTRIM(C.TELEFONO), '') AS TELEFONO, ISNULL(RTRIM(CU.DESCIUDAD), '') AS DESCIUDAD, RTRIM(V.NUMVENTA) AS NUMVENTA, " &
+            "CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, CONVERT(VARCHAR(7), V.FECHAVENTA, 120) AS MES, FC.CODNUMEROCUOTA AS CUOTA, " &
+            "CONVERT(VARCHAR(10), FC.FECHAVCTO, 103) AS FECHAVCTO, CONVERT(VARCHAR(10), FC.FECHAVCTO, 120) AS VENCIMIENTO, FC.IMPORTECUOTA, FC.SALDOCUOTA, " &
+            "DATEDIFF(DAY, FC.FECHAVCTO, GETDATE()) AS DIASATRASO FROM FACTURACOBRAR FC INNER JOIN VENTAS V ON V.CODVENTA = FC.CODVENTA " &
+            "INNER JOIN CLIENTES C ON C.CODCLIENTE = V.CODCLIENTE LEFT JOIN CIUDAD CU ON CU.CODCIUDAD = C.CODCIUDAD LEFT JOIN ZONA Z ON Z.CODZONA = C.CODZONA " &
+            "LEFT JOIN COBRADOR CO ON CO.CODCOBRADOR = ISNULL(V.CODCOBRADOR, C.CODCOBRADOR) " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(FC.SALDOCUOTA, 0) > 0 AND ISNULL(V.ESTADO, 0) <> 5 " & condicion
+    End Function
+
+#End Region
+
+#Region " Comisiones (sub-agents, supervisors and sellers) "
+
+    ''' <summary>
+    ''' Comisión de Sub-Agentes: the lines of the commission sheets (COMIBANDETALLE CD) of the
+    ''' sub-agents (P, the supplier whose NUMEROTOL is the line's agent code) of condicion, each with
+    ''' what the agent bought in the ranges of condicioncompra (CO, S) paid as tipoPago names (1 the
+    ''' operator's cards, 2 money orders, 3 top-ups, 4 against receipt, else any), and the commission
+    ''' on it: importeMillon a million, plus importePlus.
+    ''' </summary>
+    Public Function infRangoComisionSubAgente(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                              ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal importeMillon As String, ByVal condicion As String,
+                                              ByVal importePlus As String, ByVal desImporte As String, ByVal condicioncompra As String, ByVal condicioncobro As String,
+                                              ByVal tipoPago As String) As DataSet
+        Return ComisionSubAgente("ComisionSubAgente", desSucursalDesde, desSucursalHasta, fechaDesde, fechaHasta, importeMillon, condicion, importePlus, desImporte, condicioncompra, tipoPago)
+    End Function
+
+    ''' <summary>Control de Comisión de Sub-Agentes: the same lines, for any payment form.</summary>
+    Public Function infRangoComisionSubAgente_Control(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                                      ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal importeMillon As String, ByVal condicion As String,
+                                                      ByVal importePlus As String, ByVal desImporte As String, ByVal condicioncompra As String, ByVal condicioncobro As String) As DataSet
+        Return ComisionSubAgente("ComisionSubAgenteControl", desSucursalDesde, desSucursalHasta, fechaDesde, fechaHasta, importeMillon, condicion, importePlus, desImporte, condicioncompra, "0")
+    End Function
+
+    ''' <summary>
+    ''' Adelantos de Sub-Agentes: the advances (ADELANTOSDETALLE AD; the screen names their operation
+    ''' and sequence CD, as Generar Adelanto does) of the sub-agents (P) of condicion, each with what
+    ''' the agent, as a customer of the same code, bought in the sales of condicionVenta (V, S); tipo
+    ''' 1, 2 and 3 name the state of the operator's cards, the money orders and the top-ups.
+    ''' </summary>
+    Public Function infRangoAdelantoSubAgente(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                              ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicion As String, ByVal condicionVenta As String,
+                                              ByVal tipo As String) As DataSet
+        Dim estado As String = If(tipo = "2", "AD.ESTADOGIROS", If(tipo = "3", "AD.ESTADOMINI", "AD.ESTADO"))
+        Return LlenarInforme("AdelantoSubAgente", "SELECT RTRIM(P.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(AD.AGECOD) AS AGECOD, RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, '')) AS AGENTE, " &
+            "ISNULL(RTRIM(AD.NROZONA), '') AS NROZONA, ISNULL(RTRIM(AD.DESZONA), '') AS DESZONA, AD.CODOPERACION, ISNULL(AD.CODSECUENCIA, 0) AS CODSECUENCIA, " &
+            "CONVERT(VARCHAR(10), AD.FECHAADELANTO, 103) AS FECHAADELANTO, ISNULL(AD.ADELANTO, 0) AS ADELANTO, ISNULL(" & estado & ", 0) AS ESTADO, " &
+            "ISNULL((SELECT SUM(V.TOTALVENTA) FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL INNER JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE " &
+            "WHERE CL.NUMEROTOL = P.NUMEROTOL AND V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condicionVenta & "), 0) AS VENTAS " &
+            "FROM ADELANTOSDETALLE AD INNER JOIN PROVEEDOR P ON P.NUMEROTOL = AD.AGECOD WHERE P.CODEMPRESA = @EMPRESA " & condicion.Replace("CD.", "AD.") &
+            " ORDER BY P.NUMPROVEEDOR, AD.FECHAADELANTO",
+            "TIPO", tipo, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+    ''' <summary>
+    ''' Comisión de Supervisores: the units that each seller (V) sold in the sales (VE, branch S) of
+    ''' condicion, less those of its returns in condicionDevolucion, paid importe a unit.
+    ''' </summary>
+    Public Function infComisionSupervisor(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                          ByVal vendedorDesde As String, ByVal vendedorHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                          ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal importe As String, ByVal condicion As String,
+                                          ByVal condicionDevolucion As String) As DataSet
+        Return VentasPorVendedor("ComisionSupervisor", "(SELECT SUM(D.CANTIDADVENTA) FROM VENTASDETALLE D WHERE D.CODVENTA = VE.CODVENTA)",
+            "(SELECT SUM(DD.CANTIDADDEVUELTA) FROM DEVOLUCIONDETALLE DD WHERE DD.CODDEVOLUCION = VE.CODDEVOLUCION)", "0",
+            "(SUM(VENDIDO) - SUM(DEVUELTO)) * @IMPORTE", condicion, condicionDevolucion, importe, "0", fechaDesde, fechaHasta, desSucursalDesde, desSucursalHasta, desVendedorDesde, desVendedorHasta)
+    End Function
+
+    ''' <summary>
+    ''' Comisión de Vendedores Desarrolladores: the SIM cards (SIMCCARDSTOCK) and handsets
+    ''' (EQUIPOSSTOCK) that each seller sold in the sales of condicion, less the SIM cards of the sales
+    ''' returned in condicionDevolucion, paid importeSim and importeEquipo each.
+    ''' </summary>
+    Public Function infComisionVendedorDesarrollador(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                                     ByVal vendedorDesde As String, ByVal vendedorHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                                     ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal importeSim As String, ByVal condicion As String,
+                                                     ByVal condicionDevolucion As String, ByVal importeEquipo As String) As DataSet
+        Const sims As String = "(SELECT COUNT(*) FROM SIMCCARDSTOCK SC WHERE SC.CODVENTA = VE.CODVENTA)"
+        Const equipos As String = "(SELECT COUNT(*) FROM EQUIPOSSTOCK EQ WHERE EQ.CODVENTA = VE.CODVENTA)"
+        Return VentasPorVendedor("ComisionSupervisor", sims, sims, equipos, "(SUM(VENDIDO) - SUM(DEVUELTO)) * @IMPORTE + SUM(EQUIPOS) * @IMPORTE2", condicion, condicionDevolucion,
+            importeSim, importeEquipo, fechaDesde, fechaHasta, desSucursalDesde, desSucursalHasta, desVendedorDesde, desVendedorHasta)
+    End Function
+
+    ''' <summary>
+    ''' Comisión de Vendedores por Tarjetas: each sale (VE) of the sellers (V) and branches (S) of
+    ''' condicion, with the seller's commission on it: importeMillon a million, plus importePlus.
+    ''' </summary>
+    Public Function infComisionVendedorTarjeta(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                               ByVal vendedorDesde As String, ByVal vendedorHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                               ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal importeMillon As String, ByVal condicion As String,
+                                               ByVal importePlus As String, ByVal desImporte As String) As DataSet
+        Return LlenarInforme("ComisionVendedorTarjeta", "SELECT V.NUMVENDEDOR, RTRIM(V.DESVENDEDOR) AS DESVENDEDOR, S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
+            "RTRIM(VE.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), VE.FECHAVENTA, 103) AS FECHAVENTA, ISNULL(VE.TOTALVENTA, 0) AS TOTAL, " &
+            "ROUND(ISNULL(VE.TOTALVENTA, 0) * @MILLON / 1000000, 0) AS COMISION, @PLUS AS PLUS, @DESPLUS AS DESPLUS " &
+            "FROM VENTAS VE INNER JOIN SUCURSAL S ON S.CODSUCURSAL = VE.CODSUCURSAL INNER JOIN VENDEDOR V ON V.CODVENDEDOR = VE.CODVENDEDOR " &
+            "WHERE VE.CODEMPRESA = @EMPRESA AND ISNULL(VE.ESTADO, 0) <> 5 " & condicion & " ORDER BY V.NUMVENDEDOR, VE.FECHAVENTA",
+            "@MILLON", Val(importeMillon), "@PLUS", Val(importePlus), "@DESPLUS", desImporte, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta,
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+    ''' <summary>
+    ''' What each seller (V) sold in the sales (VE, branch S) of condicion and had returned in the
+    ''' returns (DEVOLUCION, also VE) of condicionDevolucion, a document's share given by vendido,
+    ''' devuelto and equipos (expressions on VE),
+    ''' with the commission that comision reckons on VENDIDO, DEVUELTO and EQUIPOS.
+    ''' </summary>
+    Private Function VentasPorVendedor(ByVal tabla As String, ByVal vendido As String, ByVal devuelto As String, ByVal equipos As String, ByVal comision As String,
+                                       ByVal condicion As String, ByVal condicionDevolucion As String, ByVal importe As String, ByVal importe2 As String,
+                                       ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                       ByVal desVendedorDesde As String, ByVal desVendedorHasta As String) As DataSet
+        Const ventas As String = "FROM VENTAS VE INNER JOIN SUCURSAL S ON S.CODSUCURSAL = VE.CODSUCURSAL INNER JOIN VENDEDOR V ON V.CODVENDEDOR = VE.CODVENDEDOR " &
+            "WHERE VE.CODEMPRESA = @EMPRESA AND ISNULL(VE.ESTADO, 0) <> 5 "
+        Return LlenarInforme(tabla, "SELECT NUMVENDEDOR, DESVENDEDOR, SUM(VENDIDO) AS VENDIDO, SUM(DEVUELTO) AS DEVUELTO, SUM(VENDIDO) - SUM(DEVUELTO) AS NETO, SUM(EQUIPOS) AS EQUIPOS, " &
+            comision & " AS COMISION FROM (SELECT V.NUMVENDEDOR, RTRIM(V.DESVENDEDOR) AS DESVENDEDOR, ISNULL(" & vendido & ", 0) AS VENDIDO, 0 AS DEVUELTO, ISNULL(" & equipos & ", 0) AS EQUIPOS " &
+            ventas & condicion & " UNION ALL SELECT V.NUMVENDEDOR, RTRIM(V.DESVENDEDOR), 0, ISNULL(" & devuelto & ", 0), 0 " & ventas.Replace("FROM VENTAS VE", "FROM DEVOLUCION VE") & condicionDevolucion &
+            ") X GROUP BY NUMVENDEDOR, DESVENDEDOR ORDER BY NUMVENDEDOR",
+            "@IMPORTE", Val(importe), "@IMPORTE2", Val(importe2), "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+            "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+    Private Function ComisionSubAgente(ByVal tabla As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                       ByVal importeMillon As String, ByVal condicion As String, ByVal importePlus As String, ByVal desImporte As String,
+                                       ByVal condicioncompra As String, ByVal tipoPago As String) As DataSet
+        Dim pago As String = ""
+        Select Case tipoPago
+            Case "1" : pago = "AND CF.CODTIPOPAGO = 10 "
+            Case "2" : pago = "AND CF.CODTIPOPAGO = 24 "
+            Case "3" : pago = "AND CF.CODTIPOPAGO = 38 "
+            Case "4" : pago = "AND CF.CODTIPOPAGO IN (2, 16) "
+        End Select
+        Dim compras As String = "ISNULL((SELECT SUM(CO.TOTALCOMPRA) FROM COMPRAS CO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = CO.CODSUCURSAL " &
+            "WHERE CO.NUMEROTOL = P.NUMEROTOL AND CO.CODEMPRESA = @EMPRESA AND EXISTS (SELECT 1 FROM COMPRASFORMAPAGO CF WHERE CF.CODCOMPRA = CO.CODCOMPRA " & pago & ") " &
+            condicioncompra & "), 0)"
+        Return LlenarInforme(tabla, "SELECT RTRIM(P.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(CD.AGECOD) AS AGECOD, RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, '')) AS AGENTE, " &
+            "ISNULL(RTRIM(CD.SUPERVISOR), '') AS SUPERVISOR, CD.CODOPERACION, ISNULL(CD.CODSECUENCIA, 0) AS CODSECUENCIA, ISNULL(CD.COMISION, 0) AS COMISIONPLANILLA, " &
+            "ISNULL(CD.APAGAR, 0) AS APAGAR, ISNULL(CD.ESTADO, 0) AS ESTADO, " & compras & " AS COMPRAS, ROUND(" & compras & " * @MILLON / 1000000, 0) + @PLUS AS COMISION, " &
+            "@MILLON AS IMPORTEMILLON, @PLUS AS PLUS, @DESPLUS AS DESPLUS FROM COMIBANDETALLE CD INNER JOIN PROVEEDOR P ON P.NUMEROTOL = CD.AGECOD " &
+            "WHERE P.CODEMPRESA = @EMPRESA " & condicion & " ORDER BY P.NUMPROVEEDOR, CD.CODOPERACION",
+            "@MILLON", Val(importeMillon), "@PLUS", Val(importePlus), "@DESPLUS", desImporte, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta,
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+#End Region
+
+End Class
+End Namespace
