@@ -208,4 +208,15 @@ Partial Public Class Funcion
                       "WHERE C.CODEMPRESA = @EMPRESA AND ISNULL(C.NUMEROTOL, '') <> '' ORDER BY C.NUMEROTOL", codEmpresa)
     End Function
 
+    ''' <summary>
+    ''' What a sale still allows to credit: its total less the credit notes in force (ESTADO 0) that
+    ''' return it; 0 when the sale is not found.
+    ''' </summary>
+    Public Function SaldoNC(ByVal codVenta As Object) As Decimal
+        Dim dt As DataTable = Tabla_Parametros("SELECT ISNULL(V.TOTALVENTA, 0) - ISNULL((SELECT SUM(D.TOTALDEVOLUCION) FROM DEVOLUCION D " &
+            "WHERE D.CODVENTA = V.CODVENTA AND ISNULL(D.ESTADO, 0) = 0), 0) FROM VENTAS V WHERE V.CODVENTA = @VENTA", "@VENTA", Val(codVenta))
+        If dt.Rows.Count = 0 OrElse IsDBNull(dt.Rows(0)(0)) Then Return 0
+        Return CDec(dt.Rows(0)(0))
+    End Function
+
 End Class

@@ -473,5 +473,21 @@ Partial Public Class Informes
         Return ds
     End Function
 
+    ''' <summary>
+    ''' The credit note of the Nota de Crédito screen on its pre-printed form (ImpNotaCreditolx350):
+    ''' ImpDevolucionNvoFormato's layout, its amounts to the currency's decimals, the discount printed.
+    ''' </summary>
+    Public Function ImpNotaCredito(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal desSucursal As String,
+                                   ByVal codDevolucion As Long, ByVal decimalesImporte As Integer, ByVal canDecimales As Integer) As DataSet
+        Return ImpDevolucionNvoFormato(esquema, codEmpresa, desEmpresa, codSucursal, desSucursal, codDevolucion, decimalesImporte, "S", "", "")
+    End Function
+
+    ''' <summary>The electronic credit note as the Nota de Crédito screen asks for it: ImpNotaDeCreditoDE's, with its CDC.</summary>
+    Public Function ImpNotaDeCreditoDE(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal desSucursal As String,
+                                       ByVal codDevolucion As Long, ByVal canDecimales As Integer, ByVal referencia1 As String, ByVal referencia2 As String,
+                                       ByVal referencia3 As String, ByVal referencia4 As String, ByVal referencia5 As String) As DataSet
+        Return ImpNotaDeCreditoDE(codEmpresa, codDevolucion, canDecimales, esquema)
+    End Function
+
 End Class
 End Namespace

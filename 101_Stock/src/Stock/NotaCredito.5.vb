@@ -229,7 +229,7 @@ Partial Public Class NotaCredito
             TextBox9.Tag = CodigoBarra
             ds.Dispose()
             ds.Clear()
-            ds = Productos_Datos(CodigoBarra, Principal.EmpCodigo)
+            ds = sentNotaCredito.Productos_Datos(CodigoBarra, Principal.EmpCodigo)
             ' Old bindings are cleared first, because adding a second binding to the same property
             ' of a control throws.
             LimpiarDatabindsMoneda()
@@ -300,7 +300,7 @@ Partial Public Class NotaCredito
                     ' Reads how much of this product was already returned against this sale. If
                     ' there are several rows, the last one wins. If there are none, cantDevuelta
                     ' stays 0.
-                    dr = cantidad_devuelta(ExisteVenta, TextBox9.Tag)
+                    dr = sentNotaCredito.cantidad_devuelta(ExisteVenta, TextBox9.Tag)
                     While dr.Read
                         cantDevuelta = dr.Item("cantidaddevuelta")
                     End While
