@@ -358,8 +358,15 @@ Partial Public Class Funcion
         Return Descripcion_Tabla(nombre_campo, nombre_tabla, campo_buscado, variable_ingresada, codigo_empresa)
     End Function
 
+    ''' <summary>
+    ''' Descripcion_Tabla on a join (the movements' lookups): the company is that of the join's first
+    ''' table, named by its alias ("PRESUPUESTOVENTAS A INNER JOIN ..." reads A.CODEMPRESA).
+    ''' </summary>
     Public Function Descripcion_TablaMov(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal variable_ingresada As String, ByVal codigo_empresa As Long) As String
-        Return Descripcion_Tabla(nombre_campo, nombre_tabla, campo_buscado, variable_ingresada, codigo_empresa)
+        Dim partes As String() = nombre_tabla.Trim.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+        Dim valor As Object = Consultar("SELECT RTRIM(" & nombre_campo & ") FROM " & nombre_tabla & " WHERE " & campo_buscado & " = @VALOR AND " &
+                                        partes(If(partes.Length > 1, 1, 0)) & ".CODEMPRESA = @EMPRESA", If(variable_ingresada, ""), codigo_empresa)
+        Return If(valor Is Nothing OrElse IsDBNull(valor), CStr(0), CStr(valor))
     End Function
 
     Public Function Descripcion_Tabla_SinEmpresa(ByVal nombre_campo As String, ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal variable_ingresada As String) As String

@@ -219,4 +219,84 @@ Partial Public Class Funcion
         Return CDec(dt.Rows(0)(0))
     End Function
 
+    ''' <summary>
+    ''' The company's quotes whose follow-up notice is not yet complete (FormTimer): the hours since
+    ''' each was saved, the notice already given (ESTADOCORREO), whether a sale was made from it
+    ''' (ESTADOPRESUPUESTO 1), its date, customer and seller.
+    ''' </summary>
+    Public Function Presupuesto(ByVal codEmpresa As Long) As DataTable
+        Return Tabla_Parametros("SELECT P.CODPRESUPUESTO, DATEDIFF(HOUR, ISNULL(P.FECGRA, P.FECHAPRESUPUESTO), GETDATE()) AS CANTIHORAS, ISNULL(P.ESTADOCORREO, 0) AS ESTADOCORREO, " &
+            "CASE WHEN EXISTS (SELECT 1 FROM VENTASPRESUPUESTO V WHERE V.CODPRESUPUESTO = P.CODPRESUPUESTO) THEN 1 ELSE 0 END AS ESTADOPRESUPUESTO, " &
+            "P.FECHAPRESUPUESTO, ISNULL(P.CODCLIENTE, 0) AS CODCLIENTE, ISNULL(P.CODVENDEDOR, 0) AS CODVENDEDOR FROM PRESUPUESTOVENTAS P " &
+            "WHERE P.CODEMPRESA = @EMPRESA AND ISNULL(P.ESTADO, 0) = 0 AND ISNULL(P.ESTADOCORREO, 0) < 2 AND P.FECHAPRESUPUESTO IS NOT NULL", "@EMPRESA", codEmpresa)
+    End Function
+
+    ''' <summary>The quote's follow-up notice moves from the one it had (anterior) to estado.</summary>
+    Public Sub ModiEstado(ByVal estado As Integer, ByVal codPresupuesto As Object, ByVal anterior As Integer)
+        EjecutarConParametros("UPDATE PRESUPUESTOVENTAS SET ESTADOCORREO = @ESTADO WHERE CODPRESUPUESTO = @CODIGO AND ISNULL(ESTADOCORREO, 0) = @ANTERIOR",
+                              "@ESTADO", estado, "@CODIGO", Val(codPresupuesto), "@ANTERIOR", anterior)
+    End Sub
+
+    ''' <summary>
+    ''' A notice or movement of the day into the log that the daily mails list (MOVIMIENTOCORREO), of
+    ''' its class (2: a quote's follow-up).
+    ''' </summary>
+    Public Sub insertarMovimiento(ByVal comprobante As String, ByVal numero As String, ByVal movimiento As String, ByVal estado As String, ByVal vendedor As String,
+                                  ByVal cliente As String, ByVal fechaComprobante As String, ByVal numCliente As String, ByVal monto As String, ByVal observacion As String,
+                                  ByVal clase As Integer)
+        EjecutarConParametros("INSERT INTO MOVIMIENTOCORREO (CLASE, FECHA, COMPROBANTE, NUMERO, MOVIMIENTO, ESTADO, VENDEDOR, CLIENTE, FECHACOMPROBANTE, NUMCLIENTE, MONTO, OBSERVACION) " &
+                              "VALUES (@CLASE, GETDATE(), @COMPROBANTE, @NUMERO, @MOVIMIENTO, @ESTADO, @VENDEDOR, @CLIENTE, @FECHACOMPROBANTE, @NUMCLIENTE, @MONTO, @OBSERVACION)",
+                              "@CLASE", clase, "@COMPROBANTE", comprobante, "@NUMERO", numero, "@MOVIMIENTO", movimiento, "@ESTADO", estado, "@VENDEDOR", vendedor,
+                              "@CLIENTE", cliente, "@FECHACOMPROBANTE", fechaComprobante, "@NUMCLIENTE", numCliente, "@MONTO", monto, "@OBSERVACION", observacion)
+    End Sub
+
+    ''' <summary>The log's rows of a class on the day (yyyy-MM-dd or dd/MM/yyyy), in the order they came.</summary>
+    Private Function MovimientosDelDia(ByVal clase As Integer, ByVal fecha As String) As DataTable
+        Return Tabla_Parametros("SELECT COMPROBANTE, NUMERO, MOVIMIENTO, ESTADO, VENDEDOR, CLIENTE, FECHACOMPROBANTE, NUMCLIENTE, MONTO, OBSERVACION FROM MOVIMIENTOCORREO " &
+            "WHERE CLASE = @CLASE AND FECHA >= CAST(@FECHA AS DATETIME) AND FECHA < DATEADD(DAY, 1, CAST(@FECHA AS DATETIME)) ORDER BY FECHA", "@CLASE", clase, "@FECHA", fecha)
+    End Function
+
+    Public Function obtenermensajefac(ByVal fecha As String) As DataTable
+        Return MovimientosDelDia(1, fecha)
+    End Function
+
+    Public Function obtenermensajepre(ByVal fecha As String) As DataTable
+        Return MovimientosDelDia(2, fecha)
+    End Function
+
+    Public Function obtenermensajeaju(ByVal fecha As String) As DataTable
+        Return MovimientosDelDia(3, fecha)
+    End Function
+
+    Public Function obtenermensajenc(ByVal fecha As String) As DataTable
+        Return MovimientosDelDia(4, fecha)
+    End Function
+
+    Public Function obtenermensajeinve(ByVal fecha As String) As DataTable
+        Return MovimientosDelDia(5, fecha)
+    End Function
+
+    Public Function obtenermensajemp(ByVal fecha As String) As DataTable
+        Return MovimientosDelDia(6, fecha)
+    End Function
+
+    Public Function obtenermensajeREC(ByVal fecha As String) As DataTable
+        Return MovimientosDelDia(7, fecha)
+    End Function
+
+    Public Function obtenermensajeAJE(ByVal fecha As String) As DataTable
+        Return MovimientosDelDia(8, fecha)
+    End Function
+
+    Public Function obtenermensajeCIERRE(ByVal fecha As String) As DataTable
+        Return MovimientosDelDia(9, fecha)
+    End Function
+
+    ''' <summary>Marks the day's mails of the hour as sent: True the first time, False when they already were.</summary>
+    Public Function INSERTCONTROL(ByVal fecha As String, ByVal hora As String) As Boolean
+        If Tabla_Parametros("SELECT 1 FROM CONTROLCORREO WHERE FECHA = @FECHA AND HORA = @HORA", "@FECHA", fecha, "@HORA", hora).Rows.Count > 0 Then Return False
+        EjecutarConParametros("INSERT INTO CONTROLCORREO (FECHA, HORA) VALUES (@FECHA, @HORA)", "@FECHA", fecha, "@HORA", hora)
+        Return True
+    End Function
+
 End Class

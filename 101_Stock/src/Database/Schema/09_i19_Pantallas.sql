@@ -19,3 +19,21 @@ CREATE TABLE AJUSTE (
     CODAJUSTE NUMERIC(18,0) NOT NULL, FECHAVENCIMIENTO DATETIME
 )
 GO
+
+-- The hidden timer form (FormTimer): the quote's follow-up notice already given (ESTADOCORREO: 0
+-- none, 1 at 24 hours, 2 at 48), the log of notices and movements that its daily mails list
+-- (CLASE: 1 invoices, 2 quotes, 3 adjustments, 4 credit notes, 5 inventories, 6 price changes,
+-- 7 receipts, 8 receipts from norvodor, 9 cash closings) and the daily mails already sent.
+CREATE TABLE PRESUPUESTOVENTAS (
+    CODPRESUPUESTO NUMERIC(18,0) NOT NULL, ESTADOCORREO INT
+)
+GO
+CREATE TABLE MOVIMIENTOCORREO (
+    CLASE INT, FECHA DATETIME, COMPROBANTE VARCHAR(60), NUMERO VARCHAR(40), MOVIMIENTO VARCHAR(400), ESTADO VARCHAR(100),
+    VENDEDOR VARCHAR(100), CLIENTE VARCHAR(150), FECHACOMPROBANTE VARCHAR(10), NUMCLIENTE VARCHAR(40), MONTO VARCHAR(40), OBSERVACION VARCHAR(200)
+)
+GO
+CREATE TABLE CONTROLCORREO (
+    FECHA VARCHAR(10), HORA VARCHAR(5)
+)
+GO
