@@ -5,7 +5,7 @@ Imports CrystalDecisions.ReportSource
 Imports CrystalDecisions.Shared
 
 Namespace Stock
-<ToolboxBitmap(GetType(ExportOptions), "report.bmp")> _
+<ToolboxBitmap(GetType(CrystalDecisions.Shared.ExportOptions), "report.bmp")> _
 Public Class CachedimpNotaRemisionUltimoLogo
 	Inherits Component
 	Implements ICachedReport
