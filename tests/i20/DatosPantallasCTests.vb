@@ -75,4 +75,26 @@ Public Class DatosPantallasCTests
         Assert.False(datos.ModificarComparativo("1", "2032", "100", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", 1, 1))
     End Sub
 
+    <Fact>
+    Public Sub ElReciboDeCajaAnuladoDevuelveSuCuotaYQuitaSuDeposito()
+        Valor("INSERT INTO COBRANZAS (CODCOBRANZA, CODEMPRESA, CODFORCOBRO, CODMONEDA, IMPORTECOBRO, SALDOCOBRO, IMPORTERECIBO) VALUES (2101, 1, 7, 1, 500, 0, 500) " &
+              "INSERT INTO FACTURACOBRAR (CODVENTA, CODNUMEROCUOTA, SALDOCUOTA) VALUES (2101, 1, 0) " &
+              "INSERT INTO COBRANZADEPOSITO (CODCOBRANZA, CODFORCOBRO, NUMDEPOSITO, IMPORTE, CODCREDITO) VALUES (2101, 7, 'D-1', 500, 3)")
+        Dim datos As New ZalroRex.Cobranzas
+        ' Anular Cobros de Clientes reads the receipt's payment line with the deposit that paid it.
+        Using linea = datos.Cobranzas_FormaCobro_Caja(2101, 1)
+            Assert.True(linea.Read())
+            Assert.Equal("D-1|3", CStr(linea("DEPOSITO")) & "|" & CLng(linea("CODCREDITO")))
+        End Using
+        Dim facturas As New DataTable
+        For Each columna As String In {"CodVenta", "Cuota", "Importe", "CodPagare"}
+            facturas.Columns.Add(columna)
+        Next
+        facturas.Rows.Add(2101, 1, 500, "0")
+        Assert.True(datos.Anular_Caja(2101, facturas, 0, 0, 0, 1, 1, 1, "", "1", 0, "500", 1, "", Nothing))
+        Assert.Equal(500D, CDec(Valor("SELECT SALDOCUOTA FROM FACTURACOBRAR WHERE CODVENTA = 2101")))
+        Assert.Equal(0D, CDec(Valor("SELECT IMPORTECOBRO + IMPORTERECIBO FROM COBRANZAS WHERE CODCOBRANZA = 2101")))
+        Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM COBRANZADEPOSITO WHERE CODCOBRANZA = 2101")))
+    End Sub
+
 End Class

@@ -7,9 +7,9 @@ Namespace Stock
 Partial Public Class CobroClienteAnular
     Inherits System.Windows.Forms.Form
 
-    Dim sentFuncion As Funcion.Funcion
+    Dim sentFuncion As New Funcion.Funcion
 
-    Private ZalroRex As ZalroRex.Cobranzas
+    Private ZalroRex As New ZalroRex.Cobranzas
     Dim CargarDatos As Boolean
     Dim ds As DataSet
     Dim myDataSet As Object
