@@ -76,6 +76,8 @@ Public Module Sesion
                             dialogo = abierto
                             enDialogo?.Invoke(abierto)
                             abierto.Close()
+                            ' Mono validates every box on closing: a bound box that its data refuses keeps the dialog open.
+                            If abierto.Visible Then abierto.DialogResult = DialogResult.Cancel
                         End If
                     Next
                 End Sub
