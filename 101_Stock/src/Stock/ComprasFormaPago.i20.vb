@@ -30,7 +30,7 @@ Partial Public Class ComprasFormaPago
     End Sub
 
     ''' <summary>A detail table keyed by Linea, the LIN of its payment line, with the columns named after it.</summary>
-    Private Shared Function Detalle(ByVal nombre As String, ByVal ParamArray columnas() As String) As DataTable
+    Friend Shared Function Detalle(ByVal nombre As String, ByVal ParamArray columnas() As String) As DataTable
         Dim tabla As New DataTable(nombre)
         tabla.PrimaryKey = {tabla.Columns.Add("Linea", GetType(Integer))}
         For Each columna As String In columnas

@@ -336,7 +336,7 @@ Partial Public Class DebitosProveedores
     End Sub
     Public Sub CargaFacturaCobrar()
         myDataSet2 = New DataSet
-        dr = drfaccob(Val(TextBox8.Text))
+        dr = sentDebitosProveedores.drfaccob(Val(TextBox8.Text))
         MakeTableFpago()
         limpiaFormaPago()
 
