@@ -1,0 +1,62 @@
+-- i26: what the screens R read.
+-- Listado de Cobranzas por Cobrador and Consulta de Cobranzas: the turn of a sale (1 morning, 2 afternoon), which 068's Ventas writes.
+CREATE TABLE VENTAS (
+    CODVENTA NUMERIC(18,0) NOT NULL PRIMARY KEY,
+    HORARIO NUMERIC(18,0)
+)
+GO
+-- The sub-agents' commissions and advances (Comisión de Sub-Agentes, Adelantos de Sub-Agentes): a sub-agent is a supplier, and a customer,
+-- under its agent code (NUMEROTOL), with its money-order and top-up phones; its purchases carry the code; the commission sheets
+-- (COMIBANDETALLE) and the advances (ADELANTOSDETALLE) as 093's Orden and OrdenAdelantos write them, with their states.
+CREATE TABLE PROVEEDOR (
+    CODPROVEEDOR NUMERIC(18,0) NOT NULL PRIMARY KEY,
+    NUMEROTOL VARCHAR(20),
+    CELGIRO VARCHAR(20),
+    CELMINI VARCHAR(20)
+)
+GO
+CREATE TABLE COMPRAS (
+    CODCOMPRA NUMERIC(18,0) NOT NULL PRIMARY KEY,
+    NUMEROTOL VARCHAR(20)
+)
+GO
+CREATE TABLE COMIBANDETALLE (
+    CODOPERACION NUMERIC(18,0) NOT NULL,
+    LINEANUMERO NUMERIC(18,0),
+    SUPCOD VARCHAR(20),
+    SUPERVISOR VARCHAR(100),
+    AGECOD VARCHAR(20),
+    AGENTE VARCHAR(100),
+    COMISION NUMERIC(18,2),
+    APAGAR NUMERIC(18,2),
+    ANHO VARCHAR(4),
+    MES VARCHAR(20),
+    ACTIVO INT,
+    ESTADO INT,
+    ESTADOGIROS INT,
+    ESTADOMINI INT,
+    CODSECUENCIA NUMERIC(18,0),
+    CODUSUARIO NUMERIC(18,0)
+)
+GO
+CREATE TABLE ADELANTOSDETALLE (
+    CODOPERACION NUMERIC(18,0) NOT NULL,
+    LINEANUMERO NUMERIC(18,0),
+    AGECOD VARCHAR(20),
+    CEDULA VARCHAR(20),
+    INTERB VARCHAR(50),
+    NROZONA VARCHAR(20),
+    DESZONA VARCHAR(100),
+    AGENTE VARCHAR(100),
+    ADELANTO NUMERIC(18,2),
+    ANHO VARCHAR(4),
+    MES VARCHAR(20),
+    ACTIVO INT,
+    ESTADO INT,
+    ESTADOMINI INT,
+    ESTADOGIROS INT,
+    FECHAADELANTO DATETIME,
+    CODUSUARIO NUMERIC(18,0),
+    CODSECUENCIA NUMERIC(18,0)
+)
+GO
