@@ -29,4 +29,24 @@ Partial Public Class Funcion
         Return Math.Round(CDec(filas.Rows(0)(0)) / tasa, decimales)
     End Function
 
+    ''' <summary>
+    ''' The dose of a line (1 to 5) of a vending machine: its MAQUINADETALLE.CANTIDAD as text, which the
+    ''' debit screens multiply by the line's counter; "" when the machine has no such line.
+    ''' </summary>
+    Public Function cmdText(ByVal codMaquina As Object, ByVal linea As Integer) As String
+        Dim filas As DataTable = Tabla_Parametros("SELECT RTRIM(CANTIDAD) FROM MAQUINADETALLE WHERE CODMAQUINA = @MAQUINA AND CODLINEA = @LINEA",
+                                                  "@MAQUINA", Val(codMaquina), "@LINEA", CStr(linea))
+        Return If(filas.Rows.Count = 0, "", filas.Rows(0)(0).ToString)
+    End Function
+
+    ''' <summary>
+    ''' Whether a RUC is well formed: its number, and after a dash the check digit that getDV gives
+    ''' for it; a number without a dash (an identity card) passes when it is all digits.
+    ''' </summary>
+    Public Function RucValido(ByVal ruc As String) As Boolean
+        Dim partes() As String = If(ruc, "").Trim.Split("-"c)
+        If partes.Length = 1 Then Return partes(0) <> "" AndAlso partes(0).All(AddressOf Char.IsDigit)
+        Return partes.Length = 2 AndAlso partes(0) <> "" AndAlso partes(1) = getDV(partes(0))
+    End Function
+
 End Class

@@ -121,5 +121,21 @@ Partial Public Class Informes
             "ORDER BY C.CODCONCOMPRA, D.CONLINEA",
             "@DECIMALES", canDecimales, "SUCURSAL", desSucursal, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
     End Function
+
+    ''' <summary>
+    ''' The sale's ticket, in the invoice's data (ImpfacturaautoimpresorDE); porUnidad, whether the
+    ''' layout prints the unit price, does not change the data.
+    ''' </summary>
+    Public Function impTICKET(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long,
+                              ByVal desSucursal As String, ByVal codVenta As Long, ByVal canDecimales As Integer, Optional ByVal porUnidad As Object = Nothing) As DataSet
+        Return ImpfacturaautoimpresorDE(esquema, codEmpresa, desEmpresa, codSucursal, desSucursal, codVenta, canDecimales)
+    End Function
+
+    ''' <summary>The sale's invoice for continuous paper, with the company's description that this report holds (the caller hands in none, nor the branch's).</summary>
+    Public Function impFacturaNuevoFormatoContinuo_NUEVO(ByVal esquema As String, ByVal codEmpresa As Long, ByVal codSucursal As Long, ByVal codVenta As Long,
+                                                         ByVal canDecimales As Integer, Optional ByVal cantidadLineas As Integer = 0) As DataSet
+        Return impFacturaNuevoFormatoContinuo(esquema, codEmpresa, empDescripcion, codSucursal, "", codVenta, canDecimales, cantidadLineas)
+    End Function
+
 End Class
 End Namespace

@@ -106,7 +106,7 @@ Partial Public Class Debitos_FacturacionElectronica
 
         listaprecioI = CODIGO_LISTA
 
-        ds = Producto_Precio(codigo, EmpCodigo, SucCodigo)
+        ds = sentVentas.Producto_Precio(codigo, EmpCodigo, SucCodigo)
         detPrecio = ds.Tables("Table")
 
         indice = 1
@@ -382,7 +382,7 @@ Partial Public Class Debitos_FacturacionElectronica
             End If
         Next
         DOC.Save(File.FullName)
-        If ModificarActivoDetpc(EmpCodigo, SucCodigo, IpMaquina, 0, UsuCodigo, 0) = False Then
+        If sentdetpc.ModificarActivoDetpc(EmpCodigo, SucCodigo, IpMaquina, 0, UsuCodigo, 0) = False Then
             Mensaje("Ha ocurrido un error al intentar desactivar esta máquina")
         End If
         If autorizavenci = 1 Or autorizalimi = 1 Then
@@ -463,7 +463,7 @@ Partial Public Class Debitos_FacturacionElectronica
     End Sub
 
     Public Sub CargarCliente()
-        Dim bus As New ClienteMostrador()
+        Dim bus As New ClienteMostradorSET()
         Dim fun As New Funcion.Funcion
         campo_clave_tablas = "0"
         bus.TextBox2.Text = txtCliente.Text

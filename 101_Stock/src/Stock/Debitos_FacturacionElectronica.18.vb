@@ -406,7 +406,7 @@ Partial Public Class Debitos_FacturacionElectronica
         MoverLinea(sender, True)
     End Sub
     Private Sub TxtMoneda29_LostFocus(sender As Object, e As EventArgs) Handles TxtMoneda29.LostFocus
-        MoverLinea(sender)
+        MoverLinea(sender, False)
     End Sub
     Private Sub TxtMoneda29_KeyDown(sender As Object, e As KeyEventArgs) Handles TxtMoneda29.KeyDown
         Select Case e.KeyCode
@@ -439,7 +439,7 @@ Partial Public Class Debitos_FacturacionElectronica
         MoverLinea(sender, True)
     End Sub
     Private Sub TxtMoneda30_LostFocus(sender As Object, e As EventArgs) Handles TxtMoneda30.LostFocus
-        MoverLinea(sender)
+        MoverLinea(sender, False)
     End Sub
     Private Sub cmdModificar_Click(sender As Object, e As EventArgs) Handles cmdModificar.Click
         Modificar()

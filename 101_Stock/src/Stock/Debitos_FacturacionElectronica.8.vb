@@ -332,7 +332,7 @@ Partial Public Class Debitos_FacturacionElectronica
 
             'Imprimir la venta con el formato electrónico
 
-            Dim dtImpresion As DataTable
+            Dim dtImpresion As DataSet
             Dim Impresora As String
 
             txtTipoComprobante_Validated(Nothing, Nothing)

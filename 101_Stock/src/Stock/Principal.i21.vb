@@ -30,5 +30,21 @@ Partial Module Principal
     ''' </summary>
     Public TARJETAS As String = "0", ESN As String = "0", SIMCARD As String = "0", CARGAEXPRES As String = "0"
 
+    ''' <summary>
+    ''' The point of issue of the self-printed vouchers (AUI, 310), beside PuntoExpedicion: the key
+    ''' PuntoExpedicion2 of ElriVo.xml's Usuario section.
+    ''' </summary>
+    Public PuntoExpedicion2 As String = ""
+
+    ''' <summary>
+    ''' The customer's valid mail addresses joined with commas (EMAIL, EMAIL2, EMAILSET), as GetCorreos
+    ''' gives them; "" when there is none, said in a message only when avisar.
+    ''' </summary>
+    Public Function GetCorreosOrden2(ByVal codCliente As Object, ByVal avisar As Boolean) As String
+        Dim correos = funcion.GetCorreos(codCliente).Rows.Cast(Of DataRow).Select(Function(fila) CStr(fila(0))).Where(Function(c) funcion.IsValidEmail(c)).ToArray
+        If correos.Length = 0 AndAlso avisar Then MsgBox("El cliente no posee una direccion de correo válida", MsgBoxStyle.Information)
+        Return String.Join(",", correos)
+    End Function
+
 End Module
 End Namespace

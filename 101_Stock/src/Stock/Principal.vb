@@ -411,6 +411,7 @@ Module Principal
                 If selectNodes.Attributes.GetNamedItem("key").Value = "IpMaquinaImp" Then IpMaquinaImp = selectNodes.Attributes.GetNamedItem("value").Value
                 If selectNodes.Attributes.GetNamedItem("key").Value = "IpMaquinaSuc" Then IpMaquinaSuc = selectNodes.Attributes.GetNamedItem("value").Value
                 If selectNodes.Attributes.GetNamedItem("key").Value = "PuntoExpedicion" Then PuntoExpedicion = selectNodes.Attributes.GetNamedItem("value").Value
+                If selectNodes.Attributes.GetNamedItem("key").Value = "PuntoExpedicion2" Then PuntoExpedicion2 = selectNodes.Attributes.GetNamedItem("value").Value
                 If selectNodes.Attributes.GetNamedItem("key").Value = "IpMaquina3" Then IpMaquina3 = selectNodes.Attributes.GetNamedItem("value").Value
                 If selectNodes.Attributes.GetNamedItem("key").Value = "IpMaquina2" Then IpMaquina2 = selectNodes.Attributes.GetNamedItem("value").Value
                 If selectNodes.Attributes.GetNamedItem("key").Value = "ImpresoraRemota" Then nombreImpresoraRemota = selectNodes.Attributes.GetNamedItem("value").Value
