@@ -388,7 +388,7 @@ Partial Public Class Debitos
     End Sub
 
     Public Sub CargarCliente()
-        Dim frmCliente As New ClienteMostrador
+        Dim frmCliente As New ClienteMostradorSET
         Dim m As New Funcion.Funcion
         Campo_clave_tablas = 0
         '       **************PASAR VALORES A LAESTRADA************************************************'

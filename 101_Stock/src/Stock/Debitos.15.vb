@@ -47,7 +47,7 @@ Partial Public Class Debitos
     Private Sub CargarDatosPedido(ByVal codPedido As Long)
         Dim dtPedidos As New DataTable("PEDIDOS") 'DataTable
 
-        dtPedidos = RecorrerDescripcionPedido(codPedido)
+        dtPedidos = sentVentas.RecorrerDescripcionPedido(codPedido)
 
         ' An order that returns no header row leaves every field as it was.
         If dtPedidos.Rows.Count = 0 Then Exit Sub
@@ -115,7 +115,7 @@ Partial Public Class Debitos
         ' the lines added so far.
         Try
             Dim dtDetallePedido As DataTable 'DataTable
-            dtDetallePedido = RecorrerDetallePedido(codPedido)
+            dtDetallePedido = sentVentas.RecorrerDetallePedido(codPedido)
 
             Dim canDetPedido As Integer = 0
             Dim cantidadPedido As Decimal = 0
@@ -232,7 +232,7 @@ Partial Public Class Debitos
         Dim cotizMonedaListaPrecio As Decimal
         codmoneda = CODIGO_LISTA
 
-        dtPrecio = Producto_Precio(codigo, EmpCodigo, SucCodigo)
+        dtPrecio = sentVentas.Producto_Precio(codigo, EmpCodigo, SucCodigo)
         detPrecio = dtPrecio.Tables("Table")
 
         precioEncontrado = 0
@@ -327,7 +327,7 @@ Partial Public Class Debitos
     Private Function ValidarCantidad(ByVal codProducto As Long, ByVal codSucursal As Long, ByVal cantidad As Decimal) As Decimal
         ' dr is a shared reader, so it is closed on every return path before the next product is
         ' checked.
-        dr = Producto_Sucursal(codProducto, codSucursal)
+        dr = sentVentas.Producto_Sucursal(codProducto, codSucursal)
         If dr.HasRows = False Then
             dr.Close()
             Return 0

@@ -419,7 +419,7 @@ Partial Public Class Debitos
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' Opened modally; this form waits until the assignment window is closed.
-        Dim mq As New MaquinaporCliente
+        Dim mq As New MaqCliente
         mq.ShowDialog()
 
     End Sub

@@ -1,4 +1,3 @@
-Imports Funcion.Funcion
 Imports CrystalDecisions.CrystalReports
 Imports CrystalDecisions.Shared
 Namespace Stock
@@ -87,7 +86,7 @@ Partial Public Class Debitos
         Try
             Dim ds As New DataSet
 
-            ds = Predeterminado("CODMONEDA", "NUMMONEDA", "DESMONEDA", "MONEDA", EmpCodigo, "PRIORIDAD")
+            ds = sentFuncion.Predeterminado("CODMONEDA", "NUMMONEDA", "DESMONEDA", "MONEDA", EmpCodigo, "PRIORIDAD")
             TextBox6.DataBindings.Clear()
             Label21.DataBindings.Clear()
             Label21.DataBindings.Add(New Binding("Text", ds, "Table.DESMONEDA"))
@@ -392,7 +391,7 @@ Partial Public Class Debitos
 
         If cmdGrabar.Text = "&Grabar" Then
             ' Returns the new CODVENTA; 0 means the insert failed.
-            TextBox1.Text = sentVentas.insertar(TextBox6.Tag, UsuarioVenta, EmpCodigo, txtNumSucursal.Tag, TextBox2.Tag, TextBox3.Tag, TextBox4.Text, TextBox5.Text, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TxtMoneda7.Tag, TxtMoneda8.Tag, TxtMoneda11.Tag, TxtMoneda10.TxtMonedaBase, 0, TextBox7.Tag, Estado, TextBox11.Text, detVentas, detCobranza, TextBox13.Text, IpMaquina, tipoprecio, TextBox18.Text, IpMaquina2, codcompro, TxtMoneda27.TxtMonedaBase, TextBox29.Tag, TextBox20.Tag, TextBox24.Tag, TextBox21.Tag, TextBox23.Tag, txtNumSucursal.Text, promediocomision, numSucursalPertenece, NroTimbrado, CLng(Val(lblPedido.Tag)), vuelto, dtFormaCobro, dtCheque, dtTarjeta, dtNotaCredito, CodCobrador, StockNegativo, NroTimbrado, IVA_VENTAS, IRE_VENTAS, IRP_RSP_VENTAS, NOIMPUTA_VENTAS, "0", 0, 0, "0")
+            TextBox1.Text = sentVentas.insertar(TextBox6.Tag, UsuarioVenta, EmpCodigo, txtNumSucursal.Tag, TextBox2.Tag, TextBox3.Tag, TextBox4.Text, TextBox5.Text, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TxtMoneda7.Tag, TxtMoneda8.Tag, TxtMoneda11.Tag, TxtMoneda10.TxtMonedaBase, 0, TextBox7.Tag, Estado, TextBox11.Text, detVentas, detCobranza, TextBox13.Text, IpMaquina, tipoprecio, TextBox18.Text, IpMaquina2, codcompro, TxtMoneda27.TxtMonedaBase, TextBox29.Tag, TextBox20.Tag, TextBox24.Tag, TextBox21.Tag, TextBox23.Tag, txtNumSucursal.Text, promediocomision, numSucursalPertenece, NroTimbrado, CLng(Val(lblPedido.Tag)), vuelto, dtFormaCobro, dtCheque, dtTarjeta, dtNotaCredito, CodCobrador, StockNegativo, Timbrado:=NroTimbrado, IVA_VENTAS:=IVA_VENTAS, IRE_VENTAS:=IRE_VENTAS, IRP_RSP_VENTAS:=IRP_RSP_VENTAS, NOIMPUTA_VENTAS:=NOIMPUTA_VENTAS, codPedido:="0", codpresupuesto:=0, entregado:=0, cuotas:="0")
             If TextBox1.Text = 0 Then
                 Mensaje("El registro no se ha grabado, vuelva a intentarlo")
                 Exit Sub

@@ -43,7 +43,7 @@ Partial Public Class Debitos
             autorizavenci = 0
             If minimafecha <> "" Then
 
-                diferencia = DateDiff(DateInterval.Day, minimafecha, TextBox5.Text)
+                diferencia = DateDiff(DateInterval.Day, CDate(minimafecha), CDate(TextBox5.Text))
                 If diferencia > VencimientoFactura Then
                     autorizavenci = sentFuncion.Validar_Tabla("AUTORIZAVENCIMIENTO", "AUTORIZACION", "IP", Principal.IpMaquina, Principal.EmpCodigo & " AND CODSUCURSAL = " & Principal.SucCodigo & " AND CODCLIENTE = " & TextBox2.Tag & " AND TOTALFACTURA = " & TxtMoneda12.TxtMonedaBase & " ")
                     If autorizavenci = 0 Then

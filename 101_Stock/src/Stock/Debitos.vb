@@ -20,7 +20,7 @@ Partial Public Class Debitos
     ''' </summary>
     Dim sentFuncion As Funcion.Funcion
     Dim sentfuncion2 As Funcion.Cadenas
-    Dim sentVentas As Ventas
+    Dim sentVentas As SentVentas.Ventas
     Dim sentIva As SentIva.Iva
     Dim SentSaldoCliente As SaldoCliente
     Dim sentautorizacion As Autorizacion

@@ -427,7 +427,7 @@ Partial Public Class DebitosMod
     End Sub
 
     Public Sub CargarCliente()
-        Dim frmBuscarCliente As New ClienteMostrador
+        Dim frmBuscarCliente As New ClienteMostradorSET
         Dim mStock As New Funcion.Funcion
         ' Resets the lookup key so a selection from an earlier lookup is not taken as this one.
         Campo_clave_tablas = CStr(0)

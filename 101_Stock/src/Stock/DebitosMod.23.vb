@@ -102,7 +102,7 @@ Partial Public Class DebitosMod
             End If
         Next
         For Each ctl As Control In Panel4.Controls
-            If TypeOf (ctl) Is TxtMoneda Then
+            If TypeOf (ctl) Is TxtMoneda.TxtMoneda Then
                 ctl.DataBindings().Clear()
             End If
         Next

@@ -1,7 +1,7 @@
 Namespace Stock
 ''' <summary>
 ''' What the electronic debit note screen calls and its files do not hold, as the other document
-''' screens do it (Pantallas): its captions, its header and its line cleared, its bindings cleared,
+''' screens do it (Pantallas): its start joined to its Load, its captions, its header and its line cleared, its bindings cleared,
 ''' its buttons' two states, the state of a machine's counter line, and the notice of the
 ''' electronic document received.
 ''' </summary>
@@ -12,6 +12,12 @@ Partial Public Class Debitos_FacturacionElectronica
         Ninguno = 0
         Duplicado = 2
     End Enum
+
+    ''' <summary>The screen opens on a new note; the machines' table is empty until a customer's are loaded.</summary>
+    Private Sub Debitos_FacturacionElectronica_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        dtMaq = New DataTable("dtMaq")
+        _Load()
+    End Sub
 
     ''' <summary>The captions that show a record's descriptions start empty (the designer leaves each its own name).</summary>
     Private Sub Texto()

@@ -46,5 +46,8 @@ Partial Module Principal
         Return String.Join(",", correos)
     End Function
 
+    ''' <summary>1 while the earlier debit screen (DebitosMod) has its payment dialog open to change a note's payment.</summary>
+    Public _FORCOBRO As Integer
+
 End Module
 End Namespace
