@@ -325,6 +325,23 @@ Partial Public Class Informes
     End Function
 
     ''' <summary>
+    ''' Prints the ticket of a delivery of goods (Entrega de Mercaderías) on the printer, on the
+    ''' delivery note's layout (impNotaRemision): Cabecera holds the company, the delivery's number,
+    ''' its date and the sale's number (Campo1-4); Detalle a row a product delivered under that
+    ''' number: code, description (Campo1-2) and quantity (Numero1).
+    ''' </summary>
+    Public Sub ImprimirTicketEntrega(ByVal impresora As String, ByVal numero As String)
+        Dim cabecera As String = "SELECT TOP 1 @EMPRESADES AS Campo1, RTRIM(E.NUMREMISION) AS Campo2, CONVERT(VARCHAR(10), E.FECHAENTREGA, 103) AS Campo3, RTRIM(V.NUMVENTA) AS Campo4 " &
+              "FROM VENTASENTREGA E LEFT JOIN VENTAS V ON V.CODVENTA = E.CODVENTA WHERE E.CODEMPRESA = @EMPRESA AND RTRIM(E.NUMREMISION) = @NUMERO"
+        Dim detalle As String = "SELECT RTRIM(ISNULL(P.CODIGOBARRA, '')) AS Campo1, RTRIM(ISNULL(P.DESPRODUCTO, '')) AS Campo2, E.CANTIDAD AS Numero1 " &
+              "FROM VENTASENTREGA E LEFT JOIN PRODUCTOS P ON P.CODPRODUCTO = E.CODPRODUCTO WHERE E.CODEMPRESA = @EMPRESA AND RTRIM(E.NUMREMISION) = @NUMERO"
+        Dim reporte As New Stock.impNotaRemision
+        reporte.SetDataSource(Comprobante(Esquema(), cabecera, detalle, empCodigo, Empresa(empCodigo), "", 0, 0, "@NUMERO", numero))
+        reporte.PrintOptions.PrinterName = impresora
+        reporte.PrintToPrinter(1, False, 0, 0)
+    End Sub
+
+    ''' <summary>
     ''' Estadístico de Ventas por Clientes: the sales in force of the ranges (condition on V, S, CL,
     ''' CLA, the customer's grouping, Z, VEN, P, PR, F, L and R) summed by customer and branch; numerico
     ''' 0 orders the customers by name, else by number; bruto 1 sums the gross prices, else the net.

@@ -265,7 +265,7 @@ Partial Public Class EntregaMercaderia
             Exit Sub
         End If
 
-        Dim ob As New AccesoAutorizado2
+        Dim ob As New AccesoAutorizado
         ob.ShowDialog()
         Dim acceso As Long
         If ob.Tag = True Then

@@ -3,7 +3,7 @@ Partial Public Class EntregaMercaderia
     Inherits System.Windows.Forms.Form
     Dim sentFuncion As New Funcion.Funcion
     Dim sentfuncion2 As New Funcion.Cadenas
-    Dim sentEntregaMercaderia As New sentEntregaMercaderia.EntregaMercaderia
+    Dim sentEntregaMercaderia As New SentEntregaMercaderiaManualDE.EntregaMercaderiaManualDE
     Dim sentInformes As New SentInformes.Informes
     Dim sentdetpc As New SentRangoComprobanteDetalle2.SentRangoComprobanteDetalle
     Dim myDataSet As New DataSet("myDataSet")

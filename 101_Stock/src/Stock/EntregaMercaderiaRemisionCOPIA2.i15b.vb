@@ -247,42 +247,60 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
 #End Region
 
 #Region "Tablas"
-    ''' <summary>The note's lines, as MakeDataSet fills them from the boxes.</summary>
     Private Sub MakeTable()
-        detEntrega = New DataTable("detEntrega")
-        detEntrega.Columns.Add("Lin", GetType(Long))
+        detEntrega = TablaDetEntrega()
+    End Sub
+
+    Private Sub MakeTableDetVenta()
+        detEntregaDetVentas = TablaDetVentas()
+    End Sub
+
+    Private Sub MakeTableDetEntregas()
+        DetEntregaVentas = TablaDetEntregas()
+    End Sub
+
+    ''' <summary>
+    ''' The note's lines, as MakeDataSet fills them from the boxes (the same table in the screen's
+    ''' other versions: EntregaMercaderia, EntregaMercaderiaRemision, EntregaMercaderiaRemisionCOPIA22).
+    ''' </summary>
+    Friend Shared Function TablaDetEntrega() As DataTable
+        Dim tabla As New DataTable("detEntrega")
+        tabla.Columns.Add("Lin", GetType(Long))
         For Each columna As String In {"Codigo", "Descripcion", "CantidadVentas", "CantidadEntregada", "CantidadAEntregar", "CantidadPreparada",
                                        "Sucursal", "CodEntrega"}
-            detEntrega.Columns.Add(columna, GetType(String))
+            tabla.Columns.Add(columna, GetType(String))
         Next
-        detEntrega.Columns.Add("Eliminado", GetType(Short))
-        detEntrega.Columns.Add("CodProducto", GetType(Long))
+        tabla.Columns.Add("Eliminado", GetType(Short))
+        tabla.Columns.Add("CodProducto", GetType(Long))
         For Each columna As String In {"TotalEntrega", "Pendientes", "CostoUltimo", "CostoPromedio"}
-            detEntrega.Columns.Add(columna, GetType(String))
+            tabla.Columns.Add(columna, GetType(String))
         Next
-    End Sub
+        Return tabla
+    End Function
 
     ''' <summary>The sale's lines with what was delivered of each (dgDetVentas).</summary>
-    Private Sub MakeTableDetVenta()
-        detEntregaDetVentas = New DataTable("detEntregaDetVentas")
-        detEntregaDetVentas.Columns.Add("Ven", GetType(Long))
+    Friend Shared Function TablaDetVentas() As DataTable
+        Dim tabla As New DataTable("detEntregaDetVentas")
+        tabla.Columns.Add("Ven", GetType(Long))
         For Each columna As String In {"Codigo", "Descripcion", "CantidadVentas", "CantidadPreparada", "CantidadEntregada", "Sucursal", "CodEntrega"}
-            detEntregaDetVentas.Columns.Add(columna, GetType(String))
+            tabla.Columns.Add(columna, GetType(String))
         Next
-        detEntregaDetVentas.Columns.Add("Eliminado", GetType(Short))
-        detEntregaDetVentas.Columns.Add("CodProducto", GetType(Long))
-        detEntregaDetVentas.Columns.Add("TotalEntrega", GetType(String))
-        detEntregaDetVentas.Columns.Add("Pendientes", GetType(String))
-    End Sub
+        tabla.Columns.Add("Eliminado", GetType(Short))
+        tabla.Columns.Add("CodProducto", GetType(Long))
+        tabla.Columns.Add("TotalEntrega", GetType(String))
+        tabla.Columns.Add("Pendientes", GetType(String))
+        Return tabla
+    End Function
 
     ''' <summary>The deliveries of a product of the sale (dgDetEntregas).</summary>
-    Private Sub MakeTableDetEntregas()
-        DetEntregaVentas = New DataTable("DetEntregaVentas")
-        DetEntregaVentas.Columns.Add("Ent", GetType(Long))
+    Friend Shared Function TablaDetEntregas() As DataTable
+        Dim tabla As New DataTable("DetEntregaVentas")
+        tabla.Columns.Add("Ent", GetType(Long))
         For Each columna As String In {"CodEntrega", "CodSucursal", "DesSucursal", "FechaEntrega", "CantidadEntregada", "NumRemision", "NumReparto"}
-            DetEntregaVentas.Columns.Add(columna, GetType(String))
+            tabla.Columns.Add(columna, GetType(String))
         Next
-    End Sub
+        Return tabla
+    End Function
 
     ''' <summary>A line of a delivery note loaded again, added as any other line.</summary>
     Private Sub MakeDataSet2(ByVal linea As Integer)
