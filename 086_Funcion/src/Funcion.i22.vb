@@ -43,4 +43,9 @@ Partial Public Class Funcion
         Return CStr(valor).Trim
     End Function
 
+    ''' <summary>The reasons of issue of the electronic documents (MOTIVOEMISION), as a combo lists them: Codigo and Nombre.</summary>
+    Public Function MotivoEmision() As DataTable
+        Return Tabla_Parametros("SELECT CODMOTIVOEMISION AS Codigo, RTRIM(DESMOTIVOEMISION) AS Nombre FROM MOTIVOEMISION ORDER BY NUMMOTIVOEMISION")
+    End Function
+
 End Class

@@ -342,6 +342,15 @@ Partial Public Class Informes
     End Sub
 
     ''' <summary>
+    ''' The printed electronic delivery note (impRemisionElectronica): ImpEntregaMercaderiaElectronico2's
+    ''' note of that code with the logo handed in, its stamp's fields blank.
+    ''' </summary>
+    Public Function ImpRemisionElectronica(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal numRemision As String,
+                                           ByVal codRemision As Long, Optional ByVal logo As Byte() = Nothing) As DataSet
+        Return ImpEntregaMercaderiaElectronico2(esquema, codEmpresa, desEmpresa, numRemision, "", Nothing, "", "", "", "", "", "", codRemision, "", "", 0, 0, logo)
+    End Function
+
+    ''' <summary>
     ''' Estadístico de Ventas por Clientes: the sales in force of the ranges (condition on V, S, CL,
     ''' CLA, the customer's grouping, Z, VEN, P, PR, F, L and R) summed by customer and branch; numerico
     ''' 0 orders the customers by name, else by number; bruto 1 sums the gross prices, else the net.

@@ -136,7 +136,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
     End Sub
     Public Sub InformeEntregas()
         Dim mRuta As String
-        Dim oFunciones As New Sistema
+        Dim oFunciones As New Funcion.Sistema
         Dim cReportes As New SentInformes.Informes
         Dim frpt As New VerInformes
         mRuta = oFunciones.AppPath(False)

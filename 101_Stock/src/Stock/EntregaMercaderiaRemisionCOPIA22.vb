@@ -13,7 +13,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
 
     Dim sentFuncion As New Funcion.Funcion
     Dim sentfuncion2 As New Funcion.Cadenas
-    Dim sentEntregaMercaderia As New sentEntregaMercaderia.EntregaMercaderia
+    Dim sentEntregaMercaderia As New SentEntregaMercaderiaManualDE.EntregaMercaderiaManualDE
     Dim sentdetpc As New SentDetallePc.DetPc
     Dim serie As String
     Dim Timbrado As String

@@ -19,6 +19,16 @@ Partial Module Principal
     Public DesTurno As String = ""
 
     ''' <summary>
+    ''' The connection string on which a delivery note of samples (EntregaMercaderiaRemisionCOPIA22) looks
+    ''' the sale up and reads its lines: the program's own database.
+    ''' </summary>
+    Public ReadOnly Property ConexionEspecial As String
+        Get
+            Return New BD.ABD().Conect
+        End Get
+    End Property
+
+    ''' <summary>
     ''' The scale's folders: the one its sales are read from, the one its price file is written to, and
     ''' the one the weighing scale (Configurar Báscula) leaves its files in.
     ''' </summary>
