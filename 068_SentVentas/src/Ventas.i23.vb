@@ -61,4 +61,11 @@ Partial Public Class Ventas
         Return comando.ExecuteNonQuery() > 0
     End Function
 
+    ''' <summary>The stock of the product in all the company's branches (PRODUCTOSUCURSAL), as the preparation orders weigh a line against it.</summary>
+    Public Function ExistenciaTotalProducto(ByVal codProducto As Long, ByVal codEmpresa As Long) As Decimal
+        Dim existencia As DataTable = New Funcion.Funcion().Tabla_Parametros("SELECT ISNULL(SUM(PS.CANTIDAD), 0) FROM PRODUCTOSUCURSAL PS INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PS.CODSUCURSAL " &
+                                                                             "WHERE PS.CODPRODUCTO = @PRODUCTO AND S.CODEMPRESA = @EMPRESA", "@PRODUCTO", codProducto, "@EMPRESA", codEmpresa)
+        Return CDec(existencia.Rows(0)(0))
+    End Function
+
 End Class

@@ -194,5 +194,34 @@ Partial Public Class Informes
         ticket.PrintToPrinter(1, False, 0, 0)
     End Sub
 
+    ''' <summary>
+    ''' The preparation order (number numOrden) of the sale (codVenta): the sale's header, customer
+    ''' and branch, and each product of the order with its quantity sold, prepared by the order and
+    ''' prepared in all, what is still to prepare and the branch that prepares it.
+    ''' </summary>
+    Public Function InfOrdenPreparacion(ByVal codVenta As String, ByVal numOrden As String, ByVal empresa As String, ByVal path As String) As DataSet
+        Return OrdenPreparacion("OrdenPreparacion", codVenta, numOrden, empresa, "")
+    End Function
+
+    ''' <summary>The lines of the preparation order that still have something to prepare.</summary>
+    Public Function infOrdenPreparacionPendiente(ByVal codVenta As String, ByVal numOrden As String, ByVal empresa As String, ByVal path As String) As DataSet
+        Return OrdenPreparacion("OrdenPreparacionPendiente", codVenta, numOrden, empresa, "WHERE PENDIENTEPREPARAR > 0 ")
+    End Function
+
+    Private Function OrdenPreparacion(ByVal tabla As String, ByVal codVenta As String, ByVal numOrden As String, ByVal empresa As String, ByVal condicion As String) As DataSet
+        Return LlenarInforme(tabla, "SELECT * FROM (SELECT RTRIM(OPR.NUMORPREPARACION) AS NUMORPREPARACION, CONVERT(VARCHAR(10), OPR.FECHAORPREPARACION, 103) AS FECHAORPREPARACION, " &
+            "RTRIM(V.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, RTRIM(C.NUMCLIENTE) AS NUMCLIENTE, " &
+            "RTRIM(C.APELLIDO) + ' ' + RTRIM(ISNULL(C.NOMBRE, '')) AS CLIENTE, ISNULL(RTRIM(V.DIRENVIO), '') AS DIRECCION, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, " &
+            "RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, VD.CANTIDADVENTA, OPR.CANTIDAD AS CANTIDADAPREPARAR, " &
+            "(SELECT ISNULL(SUM(O.CANTIDAD), 0) FROM ORDENPREPARACION O WHERE O.CODVENTA = OPR.CODVENTA AND O.CODPRODUCTO = OPR.CODPRODUCTO) AS CANTIDADPREPARADA, " &
+            "VD.CANTIDADVENTA - (SELECT ISNULL(SUM(O.CANTIDAD), 0) FROM ORDENPREPARACION O WHERE O.CODVENTA = OPR.CODVENTA AND O.CODPRODUCTO = OPR.CODPRODUCTO) AS PENDIENTEPREPARAR, " &
+            "ISNULL(RTRIM(SP.DESSUCURSAL), '') AS DEPOSITO, @P0 AS EMPRESADES " &
+            "FROM ORDENPREPARACION OPR INNER JOIN VENTAS V ON V.CODVENTA = OPR.CODVENTA INNER JOIN VENTASDETALLE VD ON VD.CODVENTA = OPR.CODVENTA AND VD.CODPRODUCTO = OPR.CODPRODUCTO " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = OPR.CODPRODUCTO INNER JOIN CLIENTES C ON C.CODCLIENTE = V.CODCLIENTE INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "LEFT JOIN SUCURSAL SP ON SP.CODSUCURSAL = OPR.CODSUCORDENPRE " &
+            "WHERE OPR.CODEMPRESA = @EMPRESA AND OPR.CODVENTA = @VENTA AND RTRIM(OPR.NUMORPREPARACION) = @ORDEN) ORDEN " & condicion & "ORDER BY CODIGO",
+            "@VENTA", CLng(Val(codVenta)), "@ORDEN", numOrden.Trim, "@P0", empresa)
+    End Function
+
 End Class
 End Namespace
