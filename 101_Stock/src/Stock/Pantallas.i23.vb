@@ -1,7 +1,7 @@
 Namespace Stock
 ''' <summary>
 ''' What the preparation and production order screens do alike: their background's colours, kept in
-''' ElriVo.xml beside the program.
+''' ElriVo.xml beside the program, and the preparation orders' tables and boxes.
 ''' </summary>
 Partial Module Pantallas
 
@@ -26,6 +26,103 @@ Partial Module Pantallas
             End Select
         Next
         If guardar Then doc.Save(archivo)
+    End Sub
+
+    ''' <summary>The lines of a preparation order (detPreparar), as the preparation screens fill them from their boxes.</summary>
+    Public Function LineasPreparacion() As DataTable
+        Dim lineas As DataTable = TablaDeLineas("detPreparar", "Codigo", "Descripcion", "CodPreparada", "CodProducto", "CantidadVendida", "CantidadApreparar",
+                                                "CantidadPreparada", "PendientePreparar", "CantidadEntregada", "PendienteEntregar", "Deposito")
+        lineas.Columns.Add("CodUsuario", GetType(Long))
+        lineas.Columns.Add("ULCANTIDAD", GetType(Decimal))
+        lineas.Columns.Add("TotalPrep", GetType(Boolean))
+        For Each columna As String In {"CanTotalPrep", "Cantidad", "pendiente"}
+            lineas.Columns.Add(columna, GetType(Decimal))
+        Next
+        Return lineas
+    End Function
+
+    ''' <summary>The sale's lines with what was prepared and delivered of each (detPrepararDetVentas).</summary>
+    Public Function LineasVentaPreparacion() As DataTable
+        Return TablaDeLineas("detPrepararDetVentas", "Codigo", "Descripcion", "CodPreparada", "CodProducto", "CantidadVendida", "CantidadPreparada", "PendientePreparar",
+                             "CantidadEntregada", "PendienteEntregar", "CantidadApreparar", "Deposito")
+    End Function
+
+    ''' <summary>The preparations of a product of the sale (DetEntregaVentas).</summary>
+    Public Function Preparaciones() As DataTable
+        Return TablaDeLineas("DetEntregaVentas", "CodPreparada", "CodDeposito", "Deposito", "NumOrPreparacion", "FechaPreparacion", "CantidadVendida", "CantidadPreparada",
+                             "CantidadApreparar", "PendientePreparar")
+    End Function
+
+    ''' <summary>A table named so: its line number Lin and the text columns given.</summary>
+    Private Function TablaDeLineas(ByVal nombre As String, ByVal ParamArray columnas() As String) As DataTable
+        Dim t As New DataTable(nombre)
+        t.Columns.Add("Lin", GetType(Long))
+        For Each columna As String In columnas
+            t.Columns.Add(columna, GetType(String))
+        Next
+        Return t
+    End Function
+
+    ''' <summary>
+    ''' The preparation order screens (OrdenPreparacion and its copy OrdenPreparacionJefe, whose
+    ''' boxes bear the same names): an empty order, its sale's header, the preparation's data, its
+    ''' lines (the tables given) and the report's filters.
+    ''' </summary>
+    Public Sub LimpiarPreparacion(ByVal formulario As Form, ByVal ParamArray tablas() As DataTable)
+        Poner(formulario, "", "TextBox1", "TextBox2", "TextBox3", "TextBox4", "TextBox5", "TextBox6", "TextBox7", "TextBox17", "TextBox29", "TextBox30", "TextBox32",
+              "TextBox35", "Label19", "Label20", "Label29", "Label31", "Label53", "Label57")
+        For Each tabla As DataTable In tablas
+            tabla.Rows.Clear()
+        Next
+        SinDatos(formulario, "dgDetalle", "dgDetVentas")
+        CType(formulario.Controls.Find("CheckBox1", True)(0), CheckBox).Checked = False
+        LimpiarInformePreparacion(formulario)
+    End Sub
+
+    ''' <summary>The filters of a preparation screen's report (GroupBox2), "0" meaning no limit.</summary>
+    Public Sub LimpiarInformePreparacion(ByVal formulario As Form)
+        Poner(formulario, "0", "TextBox14", "TextBox15", "TextBox16", "TextBox18", "TextBox19", "TextBox20", "TextBox21", "TextBox22")
+        Poner(formulario, "", "Label15", "Label16", "Label17", "Label18", "Label22", "Label23")
+    End Sub
+
+    ''' <summary>The line being edited on a preparation screen, its quantities 0.</summary>
+    Public Sub LimpiarLineaPreparacion(ByVal formulario As Form)
+        formulario.Controls.Find("Volcar1", True)(0).BringToFront()
+        formulario.Controls.Find("Volcar2", True)(0).SendToBack()
+        Poner(formulario, "", "TextBox9", "TextBox10", "TextBox12")
+        Poner(formulario, "0", "TxtMoneda1", "TxtMoneda2", "TxtMoneda3", "TxtMoneda4", "TxtMoneda11", "TxtMoneda12", "TxtMoneda13", "TxtMoneda19")
+    End Sub
+
+    ''' <summary>The line of a preparation screen's history (GroupBox3) and its preparations (the table given).</summary>
+    Public Sub LimpiarPreparacionesLinea(ByVal formulario As Form, ByVal preparaciones As DataTable)
+        Poner(formulario, "", "TextBox23", "TextBox24", "TextBox25", "TxtMoneda5", "TxtMoneda6", "TxtMoneda7", "TxtMoneda8", "TxtMoneda14", "TxtMoneda15", "TxtMoneda16")
+        preparaciones.Rows.Clear()
+        SinDatos(formulario, "dgDetEntregas")
+        LimpiarPreparacionLinea(formulario)
+    End Sub
+
+    ''' <summary>The boxes of one preparation of the history.</summary>
+    Public Sub LimpiarPreparacionLinea(ByVal formulario As Form)
+        Poner(formulario, "", "TextBox26", "TextBox27", "TextBox28", "TextBox34", "TxtMoneda9", "TxtMoneda17", "TxtMoneda18")
+    End Sub
+
+    ''' <summary>The form's controls of those names (those it has) show texto, with 0 as their code.</summary>
+    Private Sub Poner(ByVal formulario As Form, ByVal texto As String, ByVal ParamArray nombres() As String)
+        For Each nombre As String In nombres
+            For Each c As Control In formulario.Controls.Find(nombre, True)
+                c.Text = texto
+                c.Tag = 0
+            Next
+        Next
+    End Sub
+
+    ''' <summary>The form's grids of those names show nothing.</summary>
+    Private Sub SinDatos(ByVal formulario As Form, ByVal ParamArray grillas() As String)
+        For Each nombre As String In grillas
+            Dim grilla As DataGrid = CType(formulario.Controls.Find(nombre, True)(0), DataGrid)
+            grilla.TableStyles.Clear()
+            grilla.DataSource = Nothing
+        Next
     End Sub
 
 End Module
