@@ -18,4 +18,19 @@ Partial Public Class Ventas
         Return VentasElectronicasPorPeriodo(condicion, codigo_empresa)
     End Function
 
+    ''' <summary>
+    ''' The printed form (KuDE, a PDF that the authority's service returned) of the electronic
+    ''' transfer: saved as KUDE_<code>.pdf in carpeta, the folder of the program, for the printer; the
+    ''' text says where, or that the transfer has none yet.
+    ''' </summary>
+    Public Function Imprimir_kuDE(ByVal codTransferencia As Long, ByVal codEmpresa As Long, ByVal carpeta As String, ByVal impresora As String, ByVal tipo As Short,
+                                  ByVal copias As Integer) As String
+        Dim filas As DataTable = Leer("SELECT ISNULL(KUDE, '') FROM TRANFERENCIA WHERE CODTRANSFERENCIA = @CODIGO AND CODEMPRESA = @EMPRESA",
+                                      "@CODIGO", codTransferencia, "@EMPRESA", codEmpresa).Tables(0)
+        If filas.Rows.Count = 0 OrElse CStr(filas.Rows(0)(0)).Trim = "" Then Return "El comprobante no tiene KuDE, favor reenviar"
+        Dim archivo As String = IO.Path.Combine(If(carpeta, ""), "KUDE_" & codTransferencia & ".pdf")
+        IO.File.WriteAllBytes(archivo, Convert.FromBase64String(CStr(filas.Rows(0)(0)).Trim))
+        Return "KuDE guardado en " & archivo & " para " & impresora
+    End Function
+
 End Class

@@ -143,4 +143,21 @@ Partial Public Class Funcion
         Return timbrados
     End Function
 
+    ''' <summary>
+    ''' The stamp (campoTimbrado) of the document of that code in its table (e.g. TRANFERENCIA's
+    ''' NROTIMBRADO); "-1" when the document or its stamp is not there.
+    ''' </summary>
+    Public Function RecuperarTimbrado(ByVal tabla As String, ByVal campoCodigo As String, ByVal campoTimbrado As String, ByVal codigo As Object, ByVal ip As String) As String
+        Dim filas As DataTable = Tabla_Parametros("SELECT RTRIM(ISNULL(" & campoTimbrado & ", '')) FROM " & tabla & " WHERE " & campoCodigo & " = @CODIGO", "@CODIGO", Val(codigo & ""))
+        If filas.Rows.Count = 0 OrElse CStr(filas.Rows(0)(0)) = "" Then Return "-1"
+        Return CStr(filas.Rows(0)(0))
+    End Function
+
+    ''' <summary>The QR code of the text (the electronic document's link), as a picture.</summary>
+    Public Function GenerarQRVectorial(ByVal texto As String) As System.Drawing.Image
+        Dim escritor As New ZXing.BarcodeWriter With {.Format = ZXing.BarcodeFormat.QR_CODE,
+                                                      .Options = New ZXing.Common.EncodingOptions With {.Width = 300, .Height = 300, .Margin = 1}}
+        Return escritor.Write(If(texto, ""))
+    End Function
+
 End Class

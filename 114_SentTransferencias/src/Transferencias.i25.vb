@@ -122,4 +122,22 @@ Partial Public Class Transferencias
         Next
     End Sub
 
+    ''' <summary>
+    ''' The transfer goes back to be sent again to the authority: its signed document, CDC and
+    ''' answer are cleared, so that the next send builds them anew.
+    ''' </summary>
+    Public Function RegenerarXMLTransf(ByVal codTransferencia As Long, ByVal codEmpresa As Long) As Boolean
+        funcion.EjecutarConParametros("UPDATE TRANFERENCIA SET XML_FIRMADO = NULL, CDC = NULL, KUDE = NULL, ESTADOSET = NULL WHERE CODTRANSFERENCIA = @CODIGO AND CODEMPRESA = @EMPRESA",
+                                      "@CODIGO", codTransferencia, "@EMPRESA", codEmpresa)
+        Return True
+    End Function
+
+    ''' <summary>The authority's answer on the transfer: its printed form (KUDE), the operation, the CDC, the signed document and its state.</summary>
+    Public Function UpdateTransfElectronica(ByVal codTransferencia As Long, ByVal kude As String, ByVal idElectronica As Long, ByVal cdc As String, ByVal xmlFirmado As String,
+                                            ByVal estado As Integer) As Boolean
+        funcion.EjecutarConParametros("UPDATE TRANFERENCIA SET KUDE = @KUDE, ID_ELECTRONICA = @ID, CDC = @CDC, XML_FIRMADO = @XML, ESTADOELECTRONICO = @ESTADO WHERE CODTRANSFERENCIA = @CODIGO",
+                                      "@KUDE", If(kude, ""), "@ID", idElectronica, "@CDC", If(cdc, ""), "@XML", If(xmlFirmado, ""), "@ESTADO", estado, "@CODIGO", codTransferencia)
+        Return True
+    End Function
+
 End Class

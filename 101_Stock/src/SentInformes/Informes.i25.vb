@@ -285,5 +285,65 @@ Partial Public Class Informes
         Return NotaRemision(esquema, codEmpresa, Empresa(codEmpresa), CLng(Val(codRemision & "")))
     End Function
 
+    ''' <summary>A transfer of the company laid out as ImpTransferencia does (the balanced feed's, the products', the internal one); the rate and decimals only describe it.</summary>
+    Public Function ImpTransferenciaBalanceadoProducto(ByVal codTransferencia As Long, ByVal cotizacion As Object) As DataSet
+        Return ImpTransferencia("", empCodigo, empDescripcion, 0, "", codTransferencia)
+    End Function
+
+    Public Function ImpTransferenciaProducto(ByVal codTransferencia As Long, ByVal cotizacion As Object) As DataSet
+        Return ImpTransferencia("", empCodigo, empDescripcion, 0, "", codTransferencia)
+    End Function
+
+    Public Function ImpTransferenciaInterna(ByVal codTransferencia As Long, ByVal cotizacion As Object, ByVal decimales As Integer) As DataSet
+        Return ImpTransferencia("", empCodigo, empDescripcion, 0, "", codTransferencia)
+    End Function
+
+    ''' <summary>The delivery note of goods of a transfer (its remission when it is not sent yet), as ImpTransferencia lays it out.</summary>
+    Public Function infremisionnotadeentrega(ByVal codTransferencia As Long) As DataSet
+        Return ImpTransferencia("", empCodigo, empDescripcion, 0, "", codTransferencia)
+    End Function
+
+    ''' <summary>The transfer printed as a ticket on the printer.</summary>
+    Public Sub ImprimirTiketTmuTransferencias(ByVal impresora As String, ByVal codTransferencia As Long, ByVal codSucursal As Long, ByVal cotizacion As Object, ByVal decimales As Integer,
+                                              ByVal codEmpresa As Long, ByVal codUsuario As Long)
+        ImprimirTransferencia(New Reportes.impTransferenciaInterna, impresora, codEmpresa, codTransferencia, Nothing, 1)
+    End Sub
+
+    ''' <summary>The electronic transfer's ticket on the printer, with its QR (the link of its CDC).</summary>
+    Public Sub ImpTCElectronicoTransferencia(ByVal codTransferencia As Long, ByVal qr As Image, ByVal codEmpresa As Long, ByVal impresora As String, ByVal cotizacion As Object,
+                                             ByVal codSucursal As Long, ByVal codTicket As Object)
+        ImprimirTransferencia(New Reportes.impTransferenciaInterna, impresora, codEmpresa, codTransferencia, qr, 1)
+    End Sub
+
+    ''' <summary>The delivery slip of the goods of a transfer not sent yet, copias times.</summary>
+    Public Sub ImpTCElectronicoTransferenciaBoletaEntregaMercaderias(ByVal codTransferencia As Long, ByVal qr As Image, ByVal codEmpresa As Long, ByVal impresora As String,
+                                                                     ByVal cotizacion As Object, ByVal codSucursal As Long, ByVal copias As Integer)
+        ImprimirTransferencia(New Reportes.REMISIONENTREGADEMERCADERIAS, impresora, codEmpresa, codTransferencia, qr, copias)
+    End Sub
+
+    Public Sub imprimirBoletaDeEntregaRemision500(ByVal codTransferencia As Long, ByVal qr As Image, ByVal codEmpresa As Long, ByVal impresora As String, ByVal cotizacion As Object,
+                                                  ByVal codSucursal As Long, ByVal copias As Integer)
+        ImpTCElectronicoTransferenciaBoletaEntregaMercaderias(codTransferencia, qr, codEmpresa, impresora, cotizacion, codSucursal, copias)
+    End Sub
+
+    ''' <summary>The transfer (ImpTransferencia's data, the QR's picture in the header's QR when there is one) printed copias times on the printer.</summary>
+    Private Sub ImprimirTransferencia(ByVal reporte As CrystalDecisions.CrystalReports.Engine.ReportDocument, ByVal impresora As String, ByVal codEmpresa As Long,
+                                      ByVal codTransferencia As Long, ByVal qr As Image, ByVal copias As Integer)
+        Dim datos As DataSet = ImpTransferencia(Esquema(), codEmpresa, Empresa(codEmpresa), 0, "", codTransferencia)
+        If qr IsNot Nothing Then
+            Dim cabecera As DataTable = datos.Tables("Cabecera")
+            cabecera.Columns.Add("QR", GetType(Byte()))
+            Using imagen As New IO.MemoryStream
+                qr.Save(imagen, Drawing.Imaging.ImageFormat.Png)
+                For Each fila As DataRow In cabecera.Rows
+                    fila("QR") = imagen.ToArray
+                Next
+            End Using
+        End If
+        reporte.SetDataSource(datos)
+        reporte.PrintOptions.PrinterName = impresora
+        reporte.PrintToPrinter(Math.Max(1, copias), False, 0, 0)
+    End Sub
+
 End Class
 End Namespace

@@ -29,7 +29,7 @@ Partial Public Class TransferenciasDetalle
                     _promedio = CType(TxtMoneda3.Text, Decimal) / _Peso
                 End If
             End If
-            If _promedio > 0 Then _Envases = _Envases & " - PP = " & Math.Round(_promedio, CANDECIMALESCANTIDAD)
+            If _promedio > 0 Then _Envases = _Envases & " - PP = " & Math.Round(_promedio, CInt(CANDECIMALESCANTIDAD))
         End If
 
 
