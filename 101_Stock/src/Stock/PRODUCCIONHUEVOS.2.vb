@@ -411,7 +411,7 @@ Partial Public Class PRODUCCIONHUEVOS
         dtOrigenCostoHuevos.Rows.Clear()
 
         ' Val returns 0 when Me.Tag is not numeric.
-        Dim dsCosto As DataTable = sentenciaProduccionHuevos.DsRecorrerOrigenCosto(Val(Me.Tag))
+        Dim dsCosto As DataTable = sentProduccionHuevos.DsRecorrerOrigenCosto(Val(Me.Tag))
         limpiarDetalle()
 
         Dim dblCosto As Decimal
