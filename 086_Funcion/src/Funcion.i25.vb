@@ -160,4 +160,27 @@ Partial Public Class Funcion
         Return escritor.Write(If(texto, ""))
     End Function
 
+    ''' <summary>The chickens' productions (PRODUCCIONPOLLO) of the branch: a rearing branch has them, as a production branch has the hens' (Es_sucursalProduccion).</summary>
+    Public Function Es_sucursalRecria(ByVal codigo_sucursal As Long, ByVal codigo_empresa As Long) As Long
+        Return CLng(Consultar("SELECT COUNT(*) FROM PRODUCCIONPOLLO WHERE CODSUCURSAL = @VALOR AND CODEMPRESA = @EMPRESA", codigo_sucursal, codigo_empresa))
+    End Function
+
+    ''' <summary>The text without its separator: the parts between them, trimmed, joined by a space ("ABC 123 // CAMION" gives "ABC 123 CAMION").</summary>
+    Public Function SinSeparador(ByVal texto As String, ByVal separador As String) As String
+        Return String.Join(" ", (If(texto, "")).Split({separador}, StringSplitOptions.None).Select(Function(parte) parte.Trim).Where(Function(parte) parte <> ""))
+    End Function
+
+    ''' <summary>Whether the branch's PC (ip) has a range of numbers for the voucher type (DETPC's RANGO2).</summary>
+    Public Function VerificarRangoComprobante(ByVal codComprobante As Object, ByVal codSucursal As Object, ByVal ip As String) As Boolean
+        Return CLng(Tabla_Parametros("SELECT COUNT(*) FROM DETPC WHERE CODCOMPROBANTE = @COMPROBANTE AND CODSUCURSAL = @SUCURSAL AND IP = @IP AND ISNULL(RANGO2, 0) > 0",
+                                     "@COMPROBANTE", Val(codComprobante & ""), "@SUCURSAL", Val(codSucursal & ""), "@IP", If(ip, "")).Rows(0)(0)) > 0
+    End Function
+
+    ''' <summary>Whether the document of that code, of the kind tipo (4: a transfer), has an electronic voucher type.</summary>
+    Public Function EsElectronico(ByVal codigo As String, ByVal tipo As Integer) As Boolean
+        If tipo <> 4 Then Return False
+        Return CLng(Tabla_Parametros("SELECT COUNT(*) FROM TRANFERENCIA D INNER JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = D.CODCOMPROBANTE " &
+                                     "WHERE D.CODTRANSFERENCIA = @CODIGO AND ISNULL(T.ELECTRONICO, 0) = 1", "@CODIGO", Val(codigo & "")).Rows(0)(0)) > 0
+    End Function
+
 End Class

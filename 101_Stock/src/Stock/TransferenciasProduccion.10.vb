@@ -53,7 +53,7 @@ Partial Public Class TransferenciasProduccion
             End If
             ' PP is added only for a positive average, rounded to CANDECIMALESCANTIDAD places,
             ' e.g. "3 = 10 x 2.5 - PP = 5".
-            If peso > 0 Then m_mddetalle &= " - " & "PP = " & Math.Round(peso, CANDECIMALESCANTIDAD)
+            If peso > 0 Then m_mddetalle &= " - " & "PP = " & Math.Round(peso, CInt(CANDECIMALESCANTIDAD))
         End If
 
         ' EstadoDetalle = 2 means the row at Linea is being edited. Linea is 1-based, hence the

@@ -293,7 +293,7 @@ Partial Public Class TransferenciasProduccion
 
         Dim peso_envase As Decimal = TxtMoneda26.Text
         Dim cantidad_envases As Decimal = TxtMoneda28.Text
-        Dim result_calc As Decimal = Math.Round(peso_envase * cantidad_envases, CANDECIMALESCANTIDAD)
+        Dim result_calc As Decimal = Math.Round(peso_envase * cantidad_envases, CInt(CANDECIMALESCANTIDAD))
 
         TxtMoneda30.TextoSQL(result_calc)
     End Sub
