@@ -355,7 +355,7 @@ Partial Public Class TransferenciaCheck
         'trajo la moneda prioridad uno 
         Try
             Dim ds As New DataSet
-            ds = Predeterminado("CODMONEDA", "NUMMONEDA", "DESMONEDA", "MONEDA", EmpCodigo, "PRIORIDAD")
+            ds = sentFuncion.Predeterminado("CODMONEDA", "NUMMONEDA", "DESMONEDA", "MONEDA", EmpCodigo, "PRIORIDAD")
             TextBox6.DataBindings.Clear()
             TextBox6.DataBindings.Add(New Binding("Text", ds, "Table.NUMMONEDA"))
             TextBox6.DataBindings.Add(New Binding("Tag", ds, "Table.CODMONEDA"))
