@@ -478,7 +478,7 @@ Partial Public Class VehiculosCOPIA
         If cmdGrabar.Text = "&Grabar" Then
             ' The chofer, tipo and modalidad are sent as the internal codes in their Tag values.
             ' TextBox5 carries the ownership flag 0 or 1.
-            If SentVehiculos.Insertar(TextBox1.Text, TextBox2.Text, TextBox5.Text, TextBox3.Tag, TextBox6.Text, TextBox7.Text, TextBox8.Text, UsuCodigo, EmpCodigo, TxtTipoTransporte.Tag, TxtModalidadTransporte.Tag) = True Then
+            If SentVehiculos.Insertar(TextBox1.Text, TextBox2.Text, TextBox5.Text, TextBox3.Tag, TextBox6.Text, UsuCodigo, EmpCodigo, CStr(Val(TxtModalidadTransporte.Tag)), CStr(Val(TxtTipoTransporte.Tag)), "0", TextBox8.Text) = True Then
                 Mensaje("Registro guardado correctamente")
             Else
                 ' A failed insert clears every field, so the typed values are lost.
@@ -487,10 +487,9 @@ Partial Public Class VehiculosCOPIA
 
             End If
         End If
-        ' Modificar's argument order differs from Insertar's. Marca, RUA and the hidden record
-        ' code from TextBox4 come first. Match the Modificar signature when changing either call.
+        ' The update is keyed by the hidden record code in TextBox4.
         If cmdGrabar.Text = "&Grabar Mod." Then
-            If SentVehiculos.Modificar(TextBox8.Text, TextBox7.Text, Val(TextBox4.Text), TextBox2.Text, TextBox5.Text, TextBox3.Tag, TextBox6.Text, UsuCodigo, EmpCodigo, TxtTipoTransporte.Tag, TxtModalidadTransporte.Tag) = True Then
+            If SentVehiculos.Modificar(Val(TextBox4.Text), TextBox2.Text, TextBox5.Text, TextBox3.Tag, TextBox6.Text, UsuCodigo, EmpCodigo, Val(TxtModalidadTransporte.Tag), Val(TxtTipoTransporte.Tag), "0", TextBox8.Text) = True Then
                 Mensaje("Registro Modificado")
             Else
                 Mensaje("Registro No se Modifico")
@@ -788,7 +787,7 @@ Partial Public Class VehiculosCOPIA
         ' (8) and Enter (13). Any other key is swallowed. Enter moves focus to the next field.
         ' InStr with compare mode 1 matches without regard to case.
         buscar = "abcdefghijklmnñopqrstuvwxyzABCDEFGHIJKLMNÑOPQRSTUVWXYZáéíóúÁÉÍÓÚ/&#" & "@" & "0123456789" & Chr(8) & Chr(13) & " "
-        If InStr(buscar, Chr(c), 1) = 0 Then
+        If InStr(buscar, Chr(c), CompareMethod.Text) = 0 Then
             c = 0
         Else
             If c = 13 Then
@@ -806,7 +805,7 @@ Partial Public Class VehiculosCOPIA
 
         c = Asc(e.KeyChar)
         buscar = "abcdefghijklmnñopqrstuvwxyzABCDEFGHIJKLMNÑOPQRSTUVWXYZáéíóúÁÉÍÓÚ/&#" & "@" & "0123456789" & Chr(8) & Chr(13) & " "
-        If InStr(buscar, Chr(c), 1) = 0 Then
+        If InStr(buscar, Chr(c), CompareMethod.Text) = 0 Then
             c = 0
         Else
             If c = 13 Then
@@ -826,7 +825,7 @@ Partial Public Class VehiculosCOPIA
         ' Unlike the other fields, "*" is accepted here. It opens the chofer search and is not
         ' typed into the box.
         buscar = "abcdefghijklmnñopqrstuvwxyzABCDEFGHIJKLMNÑOPQRSTUVWXYZáéíóúÁÉÍÓÚ/&#" & "@" & "0123456789" & Chr(8) & Chr(13) & " *"
-        If InStr(buscar, Chr(c), 1) = 0 Then
+        If InStr(buscar, Chr(c), CompareMethod.Text) = 0 Then
             c = 0
         Else
             If c = 13 Then
@@ -926,7 +925,7 @@ Partial Public Class VehiculosCOPIA
 
         c = Asc(e.KeyChar)
         buscar = "abcdefghijklmnñopqrstuvwxyzABCDEFGHIJKLMNÑOPQRSTUVWXYZáéíóúÁÉÍÓÚ/&#" & "@" & "0123456789" & Chr(8) & Chr(13) & " "
-        If InStr(buscar, Chr(c), 1) = 0 Then
+        If InStr(buscar, Chr(c), CompareMethod.Text) = 0 Then
             c = 0
         Else
             If c = 13 Then
@@ -944,7 +943,7 @@ Partial Public Class VehiculosCOPIA
 
         c = Asc(e.KeyChar)
         buscar = "abcdefghijklmnñopqrstuvwxyzABCDEFGHIJKLMNÑOPQRSTUVWXYZáéíóúÁÉÍÓÚ/&#" & "@" & "0123456789" & Chr(8) & Chr(13) & " "
-        If InStr(buscar, Chr(c), 1) = 0 Then
+        If InStr(buscar, Chr(c), CompareMethod.Text) = 0 Then
             c = 0
         Else
             If c = 13 Then
@@ -1018,7 +1017,7 @@ Partial Public Class VehiculosCOPIA
         c = Asc(e.KeyChar)
         ' Same whitelist as the other fields, plus "-".
         buscar = "abcdefghijklmnñopqrstuvwxyzABCDEFGHIJKLMNÑOPQRSTUVWXYZáéíóúÁÉÍÓÚ/-&#" & "@" & "0123456789" & Chr(8) & Chr(13) & " "
-        If InStr(buscar, Chr(c), 1) = 0 Then
+        If InStr(buscar, Chr(c), CompareMethod.Text) = 0 Then
             c = 0
         Else
             If c = 13 Then
@@ -1057,7 +1056,7 @@ Partial Public Class VehiculosCOPIA
 
         c = Asc(e.KeyChar)
         buscar = "abcdefghijklmnñopqrstuvwxyzABCDEFGHIJKLMNÑOPQRSTUVWXYZáéíóúÁÉÍÓÚ/&#" & "@" & "0123456789" & Chr(8) & Chr(13) & " *"
-        If InStr(buscar, Chr(c), 1) = 0 Then
+        If InStr(buscar, Chr(c), CompareMethod.Text) = 0 Then
             c = 0
         Else
             If c = 13 Then
@@ -1136,7 +1135,7 @@ Partial Public Class VehiculosCOPIA
 
         c = Asc(e.KeyChar)
         buscar = "abcdefghijklmnñopqrstuvwxyzABCDEFGHIJKLMNÑOPQRSTUVWXYZáéíóúÁÉÍÓÚ/&#" & "@" & "0123456789" & Chr(8) & Chr(13) & " *"
-        If InStr(buscar, Chr(c), 1) = 0 Then
+        If InStr(buscar, Chr(c), CompareMethod.Text) = 0 Then
             c = 0
         Else
             If c = 13 Then
@@ -1167,7 +1166,7 @@ Partial Public Class VehiculosCOPIA
 
         c = Asc(e.KeyChar)
         buscar = "abcdefghijklmnñopqrstuvwxyzABCDEFGHIJKLMNÑOPQRSTUVWXYZáéíóúÁÉÍÓÚ/&#" & "@" & "0123456789" & Chr(8) & Chr(13) & " *"
-        If InStr(buscar, Chr(c), 1) = 0 Then
+        If InStr(buscar, Chr(c), CompareMethod.Text) = 0 Then
             c = 0
         Else
             If c = 13 Then

@@ -1,0 +1,30 @@
+Namespace SentInformes
+''' <summary>
+''' The reports of the sales screens from VariacionPrecioCantidad to VentasManual: the rows that each
+''' prints, with the screen's texts as columns for its header.
+''' </summary>
+Partial Public Class Informes
+
+    ''' <summary>
+    ''' Ventas con Tarjetas de Crédito: the card coupons with which the sales were collected, one row
+    ''' a coupon, its amount in the report's currency. The condition uses V (VENTAS), S (SUCURSAL),
+    ''' C (CAJA), TU (TURNO) and CL (CLIENTES).
+    ''' </summary>
+    Public Function infVentaTarjetaCredito(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                           ByVal moneda As Object, ByVal desMoneda As String, ByVal cotizacion As String, ByVal decimales As Integer, ByVal caja As String,
+                                           ByVal turnoDesde As String, ByVal turnoHasta As String, ByVal condiciones As String, ByVal codEmpresa As Long) As DataSet
+        Return LlenarInforme("VentaTarjetaCredito", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(C.NUMEROCAJA), '') AS NUMEROCAJA, " &
+            "RTRIM(V.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, RTRIM(CL.NUMCLIENTE) AS NUMCLIENTE, " &
+            "LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, RTRIM(ISNULL(T.DESTARJETA, '')) AS TARJETA, " &
+            "RTRIM(ISNULL(CT.NUMTARJETA, '')) AS NUMTARJETA, " & EnMoneda("CT.IMPORTE", "CT") & " AS IMPORTE " &
+            "FROM VENTAS V INNER JOIN CAJAFACTURASCOBRADAS CF ON CF.CODVENTA = V.CODVENTA INNER JOIN CAJAINGRESOS I ON I.CODINGRESO = CF.CODINGRESO " &
+            "INNER JOIN CAJATARJETAS CT ON CT.CODINGRESO = I.CODINGRESO LEFT JOIN TIPOTARJETA T ON T.CODTARJETA = CT.CODTARJETA " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL INNER JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE " &
+            "LEFT JOIN CAJA C ON C.NUMCAJA = I.NUMCAJA LEFT JOIN TURNO TU ON TU.CODTURNO = V.CODTURNO " &
+            "WHERE V.CODEMPRESA = @EMPRESA " & condiciones & " ORDER BY S.NUMSUCURSAL, TARJETA, V.FECHAVENTA, V.NUMVENTA",
+            ConMoneda(moneda, cotizacion, decimales, "MONEDA", desMoneda, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", sucursalDesde,
+                      "HASTASUCURSAL", sucursalHasta, "CAJA", caja, "DESDETURNO", turnoDesde, "HASTATURNO", turnoHasta))
+    End Function
+
+End Class
+End Namespace
