@@ -17,10 +17,10 @@ Partial Public Class VentasFormaCobro
     Dim aceptar As Boolean
     Dim NumNotaCredito As String
     Dim CodTarjeta As Long
-    Dim cotizacion1 As TxtMoneda.TxtMoneda
-    Dim cotizacion2 As TxtMoneda.TxtMoneda
-    Dim TxtImporteIngresado As TxtMoneda.TxtMoneda
-    Dim TxtMonedaVuelto As TxtMoneda.TxtMoneda
+    Dim cotizacion1 As New TxtMoneda.TxtMoneda
+    Dim cotizacion2 As New TxtMoneda.TxtMoneda
+    Dim TxtImporteIngresado As New TxtMoneda.TxtMoneda
+    Dim TxtMonedaVuelto As New TxtMoneda.TxtMoneda
     Public importeTotal As Decimal
     Dim importeIngresado As Decimal
     Dim canDecimalesRedondeoFormaCobro As Integer
@@ -190,7 +190,7 @@ Partial Public Class VentasFormaCobro
         Label73.Tag = TxtMonedaVuelto.TxtMonedaBase
     End Sub
 
-    Private Sub dgFormaPago_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub dgFormaPago_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dgFormaPago.MouseUp
         Dim linea As Integer
         ' With modificar = 0 the payment lines are read-only, so a click only moves focus.
         If modificar = 0 Then
@@ -269,12 +269,12 @@ Partial Public Class VentasFormaCobro
             TextBox5.Focus()
         End Try
     End Sub
-    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
         MostrarDataGridFormaPago()
     End Sub
 
 
-    Private Sub cmdAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAceptar.Click
         ' An underpaid sale is refused only when modificar is 1. Overpayment passes, and the
         ' change is shown in Label73. This button never closes the form; it hands focus to the
         ' exit button.
@@ -286,7 +286,7 @@ Partial Public Class VentasFormaCobro
         End If
     End Sub
 
-    Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox2.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         ' Characters not in StringCadena are turned into 0 and swallowed below.
         If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
@@ -319,7 +319,7 @@ Partial Public Class VentasFormaCobro
         End If
     End Sub
 
-    Private Sub TextBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox2.KeyDown
         If e.KeyCode = Keys.Up Then
             TextBox27.Focus()
         ElseIf e.KeyCode = Keys.Down Then
@@ -327,7 +327,7 @@ Partial Public Class VentasFormaCobro
         End If
     End Sub
 
-    Private Sub TextBox2_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox2_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.Validated
         Mensaje(sentFuncion.descripcion_rango(TextBox2, Label2, "NUMESTADO", "ESTADOCHEQUE", "DESESTADO", EmpCodigo), Nothing)
         ' An empty state is reported and focus is returned, so the cheque cannot be left without
         ' one.
@@ -345,7 +345,7 @@ Partial Public Class VentasFormaCobro
         textbox.Focus()
     End Sub
 
-    Private Sub cmdSalirFormaCobro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdSalirFormaCobro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSalirFormaCobro.Click
         ' Returns OK without rechecking the totals; the underpayment check is in cmdAceptar_Click.
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()

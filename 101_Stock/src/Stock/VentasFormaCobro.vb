@@ -3,8 +3,8 @@ Namespace Stock
 Partial Public Class VentasFormaCobro
     Inherits System.Windows.Forms.Form
 
-    Private sentFuncion As Funcion.Funcion
-    Public Fecha1 As Fecha.Fecha
+    Private sentFuncion As New Funcion.Funcion
+    Public Fecha1 As New Fecha.Fecha
     Public Moneda As String
     Public NumMoneda As String
     Public CodProveedor As Long
@@ -18,8 +18,8 @@ Partial Public Class VentasFormaCobro
     Private Tarjeta As String
     Private CodTipoCobro As Long
     Private TipoCobro As String
-    Private TxtImporteFormaCobro As TxtMoneda.TxtMoneda
-    Public TxtMonedaC1 As TxtMoneda.TxtMoneda
+    Private TxtImporteFormaCobro As New TxtMoneda.TxtMoneda
+    Public TxtMonedaC1 As New TxtMoneda.TxtMoneda
     Dim diferencia As Decimal
 
     Friend WithEvents cmdAceptar As System.Windows.Forms.Button
@@ -52,7 +52,7 @@ Partial Public Class VentasFormaCobro
     Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
 
 #Region "VALIDAR FORMAS DE COBRO"
-    Private Sub TextBox24_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox24_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox24.KeyPress
         Dim keyAscii As Short = CShort(Asc(e.KeyChar))
         If keyAscii = 13 Then TxtMoneda32.Focus()
         If keyAscii = 42 Then
@@ -68,7 +68,7 @@ Partial Public Class VentasFormaCobro
         If keyAscii = 0 Then e.Handled = True
     End Sub
 
-    Private Sub TxtMoneda32_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtMoneda32_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtMoneda32.KeyPress
         Dim keyAscii As Short = CShort(Asc(e.KeyChar))
         If keyAscii = 13 Then
             Select Case TextBox5.Text.Trim
@@ -118,7 +118,7 @@ Partial Public Class VentasFormaCobro
         If keyAscii = 0 Then e.Handled = True
     End Sub
 
-    Private Sub TextBox30_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox30_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox30.KeyPress
         Dim keyAscii As Short = CShort(Asc(e.KeyChar))
         ' Keys missing from StringCadena are dropped by setting keyAscii to 0, which marks the
         ' event handled. The other fields filtered by StringCadena follow the same pattern.
@@ -141,7 +141,7 @@ Partial Public Class VentasFormaCobro
         If keyAscii = 0 Then e.Handled = True
     End Sub
 
-    Private Sub TextBox27_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox27_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox27.KeyPress
         Dim keyAscii As Short = CShort(Asc(e.KeyChar))
         If InStr(StringCadena, Chr(keyAscii)) = 0 Then
             keyAscii = 0
@@ -151,7 +151,7 @@ Partial Public Class VentasFormaCobro
         If keyAscii = 0 Then e.Handled = True
     End Sub
 
-    Private Sub TextBox26_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox26_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox26.KeyPress
         Dim keyAscii As Short = CShort(Asc(e.KeyChar))
         If InStr(StringCadena, Chr(keyAscii)) = 0 Then
             keyAscii = 0
@@ -163,7 +163,7 @@ Partial Public Class VentasFormaCobro
         If keyAscii = 0 Then e.Handled = True
     End Sub
 
-    Private Sub TextBox28_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox28_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox28.KeyPress
         Dim keyAscii As Short = CShort(Asc(e.KeyChar))
         Dim StringValor As String = "0123456789/*" & Chr(8) & vbCr & " "
         If InStr(StringValor, Chr(keyAscii)) = 0 Then
@@ -191,7 +191,7 @@ Partial Public Class VentasFormaCobro
         If keyAscii = 0 Then e.Handled = True
     End Sub
 
-    Private Sub TextBox32_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox32_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox32.KeyPress
         Dim keyAscii As Short = CShort(Asc(e.KeyChar))
         If InStr(StringCadena, Chr(keyAscii)) = 0 Then
             keyAscii = 0
@@ -212,7 +212,7 @@ Partial Public Class VentasFormaCobro
         If keyAscii = 0 Then e.Handled = True
     End Sub
 
-    Private Sub TextBox31_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox31_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox31.KeyPress
         Dim keyAscii As Short = CShort(Asc(e.KeyChar))
         ' Enter here adds the card row at once and returns to TextBox5. The cheque and credit-note
         ' tabs instead return to cmdAceptaFormaPago.
@@ -224,7 +224,7 @@ Partial Public Class VentasFormaCobro
         If keyAscii = 0 Then e.Handled = True
     End Sub
 
-    Private Sub TextBox33_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox33_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox33.KeyPress
         Dim keyAscii As Short = CShort(Asc(e.KeyChar))
         Dim cadena As String = "01234567890" & Chr(8) & vbCr
         If InStr(StringCadena, Chr(keyAscii)) = 0 Then
@@ -238,7 +238,7 @@ Partial Public Class VentasFormaCobro
         If keyAscii = 0 Then e.Handled = True
     End Sub
 
-    Private Sub TextBox5_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox5_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox5.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
                 TextBox32.Focus()
@@ -247,7 +247,7 @@ Partial Public Class VentasFormaCobro
         End Select
     End Sub
 
-    Private Sub TextBox24_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox24_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox24.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
                 TextBox5.Focus()
@@ -256,7 +256,7 @@ Partial Public Class VentasFormaCobro
         End Select
     End Sub
 
-    Private Sub TxtMoneda32_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TxtMoneda32_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtMoneda32.KeyDown
         If e.KeyCode = Keys.Up Then
             Me.TextBox24.Focus()
         ElseIf e.KeyCode = Keys.Down Then
@@ -264,7 +264,7 @@ Partial Public Class VentasFormaCobro
         End If
     End Sub
 
-    Private Sub TextBox27_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox27_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox27.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
                 TextBox30.Focus()
@@ -273,7 +273,7 @@ Partial Public Class VentasFormaCobro
         End Select
     End Sub
 
-    Private Sub TextBox28_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox28_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox28.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
                 TextBox26.Focus()
@@ -282,7 +282,7 @@ Partial Public Class VentasFormaCobro
         End Select
     End Sub
 
-    Private Sub TextBox26_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox26_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox26.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
                 TextBox2.Focus()
@@ -294,7 +294,7 @@ Partial Public Class VentasFormaCobro
     ''' <summary>
     ''' Up and Down both move between TextBox31 and TextBox32, keeping focus inside the card tab.
     ''' </summary>
-    Private Sub TextBox31_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox31_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox31.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
                 TextBox32.Focus()
@@ -303,7 +303,7 @@ Partial Public Class VentasFormaCobro
         End Select
     End Sub
 
-    Private Sub TextBox32_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox32_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox32.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
                 TextBox31.Focus()
@@ -312,13 +312,13 @@ Partial Public Class VentasFormaCobro
         End Select
     End Sub
 
-    Private Sub TextBox5_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox5_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox5.Validated
         Mensaje(sentFuncion.validacion_codigo_tabla_dependiente(cmdAceptaFormaPago, TextBox5, Label60, "CODFORCOBRO", "TIPOFORMACOBRO", "DESFORCOBRO", "NUMFORCOBRO", EmpCodigo), WinPopup1)
         Me.CodTipoCobro = TextBox5.Tag
         Me.TipoCobro = TextBox5.Text.Trim
     End Sub
 
-    Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
         ' The validator needs a description label. A throwaway one is passed because this field
         ' shows none.
         Dim Label103 As New Label
@@ -327,7 +327,7 @@ Partial Public Class VentasFormaCobro
         NumeroCaja = TextBox1.Text
     End Sub
 
-    Private Sub TextBox24_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox24_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox24.Validated
         ' Without a payment type, currency validation and conversion are skipped entirely.
         If TextBox5.Text.Trim = "" Then Exit Sub
         Mensaje(sentFuncion.validacion_codigo_tabla_dependiente(cmdAceptaFormaPago, TextBox24, Label55, "CODMONEDA", "MONEDA", "DESMONEDA", "NUMMONEDA", EmpCodigo), WinPopup1)
@@ -363,11 +363,11 @@ Partial Public Class VentasFormaCobro
         TxtMoneda32.TextoSQL(TxtMoneda32.Text)
     End Sub
 
-    Private Sub TextBox30_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox30_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox30.Validated
         Mensaje(sentFuncion.validacion_codigo_tabla_dependiente(cmdAceptaFormaPago, TextBox30, Label67, "CODBANCO", "BANCO", "DESBANCO", "NUMBANCO", EmpCodigo), WinPopup1)
     End Sub
 
-    Private Sub TextBox27_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox27_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox27.Validated
         If cmdAceptaFormaPago.Enabled Then
             If TextBox30.Text.Length <> 0 And TextBox27.Text.Length <> 0 Then
                 ' Re-reads the bank key from the typed bank number. Elsewhere in this code the Tag
@@ -385,7 +385,7 @@ Partial Public Class VentasFormaCobro
         End If
     End Sub
 
-    Private Sub TextBox28_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox28_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox28.Validated
         If cmdAceptaFormaPago.Enabled Then
             If TextBox28.Text.Trim = "" Then Exit Sub
             ' IsDate follows the current culture. An unreadable date is cleared rather than kept.
@@ -396,11 +396,11 @@ Partial Public Class VentasFormaCobro
         End If
     End Sub
 
-    Private Sub TextBox32_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox32_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox32.Validated
         Mensaje(sentFuncion.validacion_codigo_tabla_dependiente(cmdAceptaFormaPago, TextBox32, Label68, "CODTARJETA", "TIPOTARJETA", "DESTARJETA", "NUMTIPOTARJE", EmpCodigo), WinPopup1)
     End Sub
 
-    Private Sub TextBox24_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox24_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox24.GotFocus
         If TextBox24.Text = "" Then MonedaPredeterminadaPago()
     End Sub
 
@@ -475,11 +475,11 @@ Partial Public Class VentasFormaCobro
         End If
     End Sub
 
-    Private Sub cmdAceptaFormaPago_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdAceptaFormaPago_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAceptaFormaPago.Click
         AgregarDetalleFormaPago()
     End Sub
 
-    Private Sub cmdEliminaFormaPago_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdEliminaFormaPago_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdEliminaFormaPago.Click
         EliminarDetalleFormaPago()
     End Sub
 #End Region
