@@ -26,5 +26,27 @@ Partial Public Class Informes
                       "HASTASUCURSAL", sucursalHasta, "CAJA", caja, "DESDETURNO", turnoDesde, "HASTATURNO", turnoHasta))
     End Function
 
+    ''' <summary>
+    ''' A sale as its screen holds it, before or after it is saved: the header's texts (branch, voucher,
+    ''' number, currency, customer, date, vendor, totals) and its lines, laid out as infConsultaPT does it.
+    ''' </summary>
+    Public Function infConsultaVenta(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Object, ByVal desSucursal As String,
+                                     ByVal comprobante As String, ByVal numero As String, ByVal codMoneda As Object, ByVal desMoneda As String, ByVal decimales As Integer,
+                                     ByVal lineas As DataTable, ByVal numCliente As String, ByVal cliente As String, ByVal fecha As String, ByVal desComprobante As String,
+                                     ByVal vendedor As String, ByVal numMoneda As String, ByVal total1 As String, ByVal total2 As String, ByVal total3 As String,
+                                     ByVal total4 As String) As DataSet
+        Dim datos As DataSet = infConsultaPT(esquema, codEmpresa, desEmpresa, codSucursal, desSucursal, comprobante, numero, codMoneda, desMoneda, decimales, lineas,
+                                             numCliente, cliente, fecha, desComprobante, vendedor, numMoneda, total1, total2)
+        Dim cabecera As DataTable = datos.Tables("CABECERA")
+        For Each columna As String() In {({"NUMPROVEEDOR", "NUMCLIENTE"}), ({"PROVEEDOR", "CLIENTE"}), ({"OBSERVACION", "VENDEDOR"})}
+            cabecera.Columns(columna(0)).ColumnName = columna(1)
+        Next
+        cabecera.Columns.Add("TOTAL3", GetType(String))
+        cabecera.Columns.Add("TOTAL4", GetType(String))
+        cabecera.Rows(0)("TOTAL3") = total3
+        cabecera.Rows(0)("TOTAL4") = total4
+        Return datos
+    End Function
+
 End Class
 End Namespace

@@ -541,7 +541,7 @@ Partial Public Class VentasConsignacion
 
             TextBox12.DataBindings.Add(New Binding("Text", rs2, "Table.CODIVA"))
             'Cohiciente
-            rs3 = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text), EmpCodigo)
+            rs3 = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("tag", rs3, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("tag", rs3, "Table.COHEFICIENTE"))
 
