@@ -99,7 +99,7 @@ Partial Public Class Debitos2
 
                     Data.Dispose()
                     Data.Clear()
-                    Data = Productos_Datos(NumProducto, EmpCodigo, SucCodigo, 1, TextBox6.Tag)
+                    Data = sentVentas.Productos_Datos(NumProducto, EmpCodigo, SucCodigo, 1, TextBox6.Tag)
 
                     ' Existing bindings are cleared first because adding a second binding to the
                     ' same property throws.
@@ -211,7 +211,7 @@ Partial Public Class Debitos2
                     ' When StockNegativo is 0, the line is reset in three cases: no stock row,
                     ' zero stock, or a quantity above branch stock. cantidadsucursal holds the
                     ' last row read, or 0 if none.
-                    dr = Producto_Sucursal(TextBox9.Tag, txtNumSucursal.Tag)
+                    dr = sentVentas.Producto_Sucursal(TextBox9.Tag, txtNumSucursal.Tag)
                     CantidadVender = TxtMoneda3.Text
                     If dr.HasRows Then
                         While dr.Read()

@@ -420,7 +420,7 @@ Partial Public Class Debitos2
     End Sub
 
     Public Sub CargarCliente()
-        Dim frmCliente As New ClienteMostrador
+        Dim frmCliente As New ClienteMostradorSET
         Dim f As New Funcion.Funcion
 
         Dim Cadena As String

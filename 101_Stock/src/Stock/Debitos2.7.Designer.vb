@@ -8,7 +8,7 @@ Partial Class Debitos2
     Dim sentIva As New Global.SentIva.IVA
     Dim SentSaldoCliente As New Global.SentSaldoCliente.SaldoCliente
     Dim sentautorizacion As New Global.SentAutorizacion.Autorizacion
-    Dim sentdetpc As New Global.SentRangoComprobanteDetalle.SentRangoComprobanteDetalle
+    Dim sentdetpc As New SentRangoComprobanteDetalle.SentRangoComprobanteDetalle
     Dim dtFormaCobro As New DataTable("dtFormaCobro")
     Dim dtCheque As New DataTable("dtCheque")
     Dim dtTarjeta As New DataTable("dtTarjeta")
