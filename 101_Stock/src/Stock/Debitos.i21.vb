@@ -7,10 +7,10 @@ Namespace Stock
 Partial Public Class Debitos
 
     ''' <summary>
-    ''' The screen opens on a new note, with its data classes and tables made (the machines' table
-    ''' empty until a customer's are loaded).
+    ''' Its data classes and the lines' table are made before the designer's boxes are, whose
+    ''' handlers already read them.
     ''' </summary>
-    Private Sub Debitos_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Public Sub New()
         sentFuncion = New Funcion.Funcion
         sentfuncion2 = New Funcion.Cadenas
         sentVentas = New SentVentas.Ventas
@@ -22,6 +22,12 @@ Partial Public Class Debitos
         myDataSet = New DataSet
         myDataSet2 = New DataSet
         dtMaq = New DataTable("dtMaq")
+        MakeTable()
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>The screen opens on a new note, with its tables made, as its save and cancel start it again.</summary>
+    Private Sub Debitos_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         HabilitarBotones()
         Panel5.Visible = False
         Panel4.Visible = True

@@ -7,10 +7,10 @@ Namespace Stock
 Partial Public Class DebitosMod
 
     ''' <summary>
-    ''' The screen opens on a new note, with its data classes and tables made (the machines' table
-    ''' empty until a customer's are loaded), as its save and cancel start it again.
+    ''' Its data classes and the lines' table are made before the designer's boxes are, whose
+    ''' handlers already read them.
     ''' </summary>
-    Private Sub Ventas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Public Sub New()
         sentFuncion = New Funcion.Funcion
         sentfuncion2 = New Funcion.Cadenas
         sentVentas = New SentVentas.Ventas
@@ -20,7 +20,13 @@ Partial Public Class DebitosMod
         sentdetpc = New SentRangoComprobanteDetalle.SentRangoComprobanteDetalle
         SentMaquinaDetalle = New SentMaquinas.MaquinaCliente
         myDataSet2 = New DataSet
-        If dtMaq Is Nothing Then dtMaq = New DataTable("dtMaq")
+        dtMaq = New DataTable("dtMaq")
+        MakeTable()
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>The screen opens on a new note, with its tables made, as its save and cancel start it again.</summary>
+    Private Sub Ventas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         HabilitarBotones()
         Panel5.Visible = False
         Panel4.Visible = True
