@@ -71,7 +71,7 @@ Partial Public Class IngresoPTerminado
     ''' </summary>
     Dim sentFuncion As Funcion.Funcion
     Dim sentfuncion2 As Funcion.Cadenas
-    Dim sentCompras As Compra
+    Dim sentCompras As SentCompra.Compra
     Dim sentdetpc As DetPc
     ''' <summary>
     ''' These two are declared As Object, so any member reached through them is bound at run time. A
