@@ -202,7 +202,7 @@ Partial Public Class IngresoPTerminado
                                                   TxtMoneda7.TxtMonedaBase, TxtMoneda8.TxtMonedaBase, TxtMoneda11.TxtMonedaBase, TxtMoneda12.TxtMonedaBase,
                                                   TxtMoneda9.TxtMonedaBase, TxtMoneda10.TxtMonedaBase, TextBox7.Text.Trim, detCompra, detPaganza, IpMaquina,
                                                   CLng(Val(TextBox13.Tag)), CLng(Val(TextBox12.Tag)), If(RadioButton2.Checked, 1, 0), New DataTable, False, "", "",
-                                                  New DataTable, 0)
+                                                  New DataTable, 0, "0")
         If codigo = 0 Then
             Mensaje("El registro no se ha grabado, vuelva a intentarlo")
             Exit Sub

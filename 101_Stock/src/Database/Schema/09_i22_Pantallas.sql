@@ -64,3 +64,19 @@ CREATE TABLE VENTASENTREGA (
     OBSERVACION VARCHAR(200)
 )
 GO
+-- Ingreso de Producto Terminado: a purchase as SentCompra.Compra.insertar records it.
+CREATE TABLE COMPRAS (
+    CODCOMPRA NUMERIC(18,0) NOT NULL,
+    COTIZACION3 NUMERIC(18,5),
+    FACTURAS VARCHAR(200),
+    TIMBRADO VARCHAR(20),
+    TOTALCOMPRABRUTO NUMERIC(18,5),
+    FECHAFISCAL DATETIME
+)
+GO
+-- The purchases of external expenses linked to a purchase (CODCOMPRAP), which its browse sums.
+CREATE TABLE COMPRASGASTOSEXTERNOS (
+    CODCOMPRA NUMERIC(18,0) NOT NULL,
+    CODCOMPRAP NUMERIC(18,0)
+)
+GO
