@@ -3,7 +3,8 @@ Imports Xunit
 
 ''' <summary>
 ''' The data parts that the screens M and O are the first to call: the automatic transfers of a
-''' replenishment (Orden de Compra por Reposición) and a restaurant table's account (the Mesa screens).
+''' replenishment (Orden de Compra por Reposición), a restaurant table's account (the Mesa screens) and
+''' a product's stock in all the company's branches (the preparation orders).
 ''' </summary>
 <CollectionDefinition("i23")>
 Public Class I23Collection
@@ -67,6 +68,14 @@ Public Class ReposicionMesaTests
         Assert.Equal("2.5|1100|7", $"{CDec(detalle("CANTIDAD")):0.##}|{CDec(detalle("PRECIOVENTABRUTO")):0.##}|{detalle("COMANDANUMERO")}")
         Assert.True(presupuesto.EliminarPresupuestoGeneradoParaMesa(codigo))
         Assert.DoesNotContain(New Funcion.Funcion().mesasAbiertas(1).Tables(0).Rows.Cast(Of DataRow), Function(f) CLng(f("CODIGO")) = 23001)
+    End Sub
+
+    <Fact>
+    Public Sub Existencia_SumaLasSucursalesDeLaEmpresaSola()
+        Ejecutar("IF NOT EXISTS (SELECT 1 FROM SUCURSAL WHERE CODSUCURSAL = 233) INSERT INTO SUCURSAL (CODSUCURSAL, CODEMPRESA, NUMSUCURSAL, DESSUCURSAL) VALUES (233, 2, '233', 'OTRA EMPRESA') " &
+                 "DELETE FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 23001 " &
+                 "INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, CANTIDAD) VALUES (23001, 231, 4.5), (23001, 232, -1), (23001, 233, 100)")
+        Assert.Equal(3.5D, New SentVentas.Ventas().ExistenciaTotalProducto(23001, 1))
     End Sub
 
 End Class
