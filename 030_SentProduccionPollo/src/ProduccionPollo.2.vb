@@ -38,7 +38,7 @@ Public Class ProduccionPollo
               " PR.CODPRODUCTO, RTRIM(PR.CODIGOBARRA) AS CODIGOBARRA, RTRIM(PR.DESPRODUCTO) AS PRODUCTO, " & _
               " RTRIM(M.NUMMONEDA) AS NUMMONEDA, RTRIM(M.DESMONEDA) AS MONEDA, P.CANTIDADACTUAL AS CANTIDAD, " & _
               " P.COSTOACTUAL AS COSTO, (P.CANTIDADACTUAL * P.COSTOACTUAL) AS COSTOTOTAL " & _
-              " FROM PRODUCCIONPOLLO P " & _
+              " FROM " & tablaProduccion & " P " & _
               " INNER JOIN SUCURSAL S ON S.CODSUCURSAL = P.CODSUCURSAL " & _
               " LEFT OUTER JOIN SUCURSAL SP ON SP.CODSUCURSAL = S.CODSUCURSALPERTENECE " & _
               " LEFT OUTER JOIN SUCURSAL SL ON SL.CODSUCURSAL = P.CODSUCLOTE   " & _
@@ -76,33 +76,33 @@ Public Class ProduccionPollo
               " P.COSTOACTUAL AS COSTO, ( " & vbCrLf & _
               " /* COMPRAS */ " & vbCrLf & _
               " ISNULL((SELECT SUM(PD.CANTIDAD * PD.COSTO * PD.COTIZACION1) / P.COTIZACION1 " & vbCrLf & _
-              " FROM PRODUCCIONPOLLODETALLE PD " & vbCrLf & _
+              " FROM " & tablaProduccion & "DETALLE PD " & vbCrLf & _
               " WHERE PD.CODCOMPRA IS NOT NULL " & vbCrLf & _
               " AND PD.CODPRODUCCION = P.CODPRODUCCION), 0) " & vbCrLf & _
               " - /* DEVOLUCION COMPRAS */ " & vbCrLf & _
               " ISNULL((SELECT SUM(PD.CANTIDAD * PD.COSTO * PD.COTIZACION1) / P.COTIZACION1 " & vbCrLf & _
-              " FROM PRODUCCIONPOLLODETALLE PD " & vbCrLf & _
+              " FROM " & tablaProduccion & "DETALLE PD " & vbCrLf & _
               " WHERE PD.CODDEVOLUCIONCOMPRA IS NOT NULL " & vbCrLf & _
               " AND PD.CODPRODUCCION = P.CODPRODUCCION), 0) " & vbCrLf & _
               " + /* TRANSFERENCIAS INICIALES Y GASTOS */ " & vbCrLf & _
               " ISNULL((SELECT SUM(PD.CANTIDAD * PD.COSTO * PD.COTIZACION1) / P.COTIZACION1 " & vbCrLf & _
-              " FROM PRODUCCIONPOLLODETALLE PD " & vbCrLf & _
+              " FROM " & tablaProduccion & "DETALLE PD " & vbCrLf & _
               " WHERE PD.CODTRANSFERENCIA IS NOT NULL " & vbCrLf & _
               " AND PD.CODPRODUCTO <> " & CODPOLLO & vbCrLf & _
               " AND PD.CODPRODUCCION = P.CODPRODUCCION), 0) " & vbCrLf & _
               " + /* AJUSTES POSITIVOS POLLITOS */ " & vbCrLf & _
               " ISNULL((SELECT SUM(PD.CANTIDAD * PD.COSTO * PD.COTIZACION1) / P.COTIZACION1 " & vbCrLf & _
-              " FROM PRODUCCIONPOLLODETALLE PD " & _
+              " FROM " & tablaProduccion & "DETALLE PD " & _
               " INNER JOIN AJUSTE A ON A.CODAJUSTE = PD.CODAJUSTE " & vbCrLf & _
               " WHERE PD.CODAJUSTE IS NOT NULL AND A.TIPOAJUSTE= 1 AND PD.CODPRODUCTO = " & CODPOLLITO & vbCrLf & _
               " AND PD.CODPRODUCCION = P.CODPRODUCCION), 0) " & vbCrLf & _
               " - /* AJUSTES NEGATIVOS MORTANDAD */" & vbCrLf & _
               " ISNULL((SELECT SUM(PD.CANTIDAD * PD.COSTO * PD.COTIZACION1) / P.COTIZACION1 " & vbCrLf & _
-              " FROM PRODUCCIONPOLLODETALLE PD " & _
+              " FROM " & tablaProduccion & "DETALLE PD " & _
               " INNER JOIN AJUSTE A ON A.CODAJUSTE = PD.CODAJUSTE " & vbCrLf & _
               " WHERE PD.CODAJUSTE IS NOT NULL AND A.TIPOAJUSTE= 0 AND PD.CODPRODUCTO =  " & CODPOLLITO & vbCrLf & _
               " AND PD.CODPRODUCCION = P.CODPRODUCCION), 0)) AS COSTOTOTAL " & vbCrLf & _
-              "  FROM PRODUCCIONPOLLO P INNER JOIN PRODUCTOS PR ON PR.CODPRODUCTO = P.CODPRODUCTO " & vbCrLf & _
+              "  FROM " & tablaProduccion & " P INNER JOIN PRODUCTOS PR ON PR.CODPRODUCTO = P.CODPRODUCTO " & vbCrLf & _
               " INNER JOIN MONEDA M ON M.CODMONEDA = P.CODMONEDA " & vbCrLf & _
               " INNER JOIN SUCURSAL S ON S.CODSUCURSAL = P.CODSUCURSAL " & vbCrLf & _
               " LEFT OUTER JOIN SUCURSAL SP ON SP.CODSUCURSAL = S.CODSUCURSALPERTENECE " & vbCrLf & _
@@ -129,7 +129,7 @@ Public Class ProduccionPollo
         sql = ""
         sql = " SELECT P.CANTIDADCOMPRADA, P.CANTIDADDEVUELTA, P.CANTIDADTRANSFERIDA, " & _
               " P.CANTIDADMUERTA, P.COSTOINICIAL " & _
-              " FROM PRODUCCIONPOLLO P " & _
+              " FROM " & tablaProduccion & " P " & _
               " WHERE P.CODPRODUCCION = " & codProduccion
         Try
             cmd.Connection = sqlc
@@ -159,7 +159,7 @@ Public Class ProduccionPollo
             " PD.CANTIDAD AS CANTIDAD, PD.COSTO AS COSTO, " & vbCrLf & _
             " (PD.CANTIDAD * PD.COSTO) AS COSTOTOTAL, " & vbCrLf & _
             " PD.CODMONEDA, RTRIM(M.NUMMONEDA) AS MONEDA, PD.COTIZACION1, LINEANUMERO " & vbCrLf & _
-            " FROM PRODUCCIONPOLLODETALLE PD INNER JOIN MONEDA M ON M.CODMONEDA = PD.CODMONEDA " & vbCrLf & _
+            " FROM " & tablaProduccion & "DETALLE PD INNER JOIN MONEDA M ON M.CODMONEDA = PD.CODMONEDA " & vbCrLf & _
             " INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = PD.CODPRODUCTO " & vbCrLf & _
             " INNER JOIN COMPRAS C ON PD.CODCOMPRA = C.CODCOMPRA " & vbCrLf & _
             " INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = C.CODCOMPROBANTE " & vbCrLf & _
@@ -176,7 +176,7 @@ Public Class ProduccionPollo
             " PD.CANTIDAD AS CANTIDAD, PD.COSTO AS COSTO, " & vbCrLf & _
             " (PD.CANTIDAD * PD.COSTO) AS COSTOTOTAL, " & vbCrLf & _
             " PD.CODMONEDA, RTRIM(M.NUMMONEDA) AS MONEDA, PD.COTIZACION1, LINEANUMERO " & vbCrLf & _
-            " FROM PRODUCCIONPOLLODETALLE PD INNER JOIN MONEDA M ON M.CODMONEDA = PD.CODMONEDA " & vbCrLf & _
+            " FROM " & tablaProduccion & "DETALLE PD INNER JOIN MONEDA M ON M.CODMONEDA = PD.CODMONEDA " & vbCrLf & _
             " INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = PD.CODPRODUCTO " & vbCrLf & _
             " INNER JOIN TRANFERENCIA TR ON PD.CODTRANSFERENCIA = TR.CODTRANSFERENCIA " & vbCrLf & _
             " INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = TR.CODCOMPROBANTE " & vbCrLf & _
@@ -193,7 +193,7 @@ Public Class ProduccionPollo
             " PD.CANTIDAD AS CANTIDAD, PD.COSTO AS COSTO, " & vbCrLf & _
             " (PD.CANTIDAD * PD.COSTO) AS COSTOTOTAL, " & vbCrLf & _
             " PD.CODMONEDA, RTRIM(M.NUMMONEDA) AS MONEDA, PD.COTIZACION1, LINEANUMERO " & vbCrLf & _
-            " FROM PRODUCCIONPOLLODETALLE PD INNER JOIN MONEDA M ON M.CODMONEDA = PD.CODMONEDA " & vbCrLf & _
+            " FROM " & tablaProduccion & "DETALLE PD INNER JOIN MONEDA M ON M.CODMONEDA = PD.CODMONEDA " & vbCrLf & _
             " INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = PD.CODPRODUCTO " & vbCrLf & _
             " INNER JOIN DEVOLUCIONCOMPRA DC ON PD.CODDEVOLUCIONCOMPRA = DC.CODDEVOLUCION " & vbCrLf & _
             " INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = DC.CODCOMPROBANTE " & vbCrLf & _
@@ -210,7 +210,7 @@ Public Class ProduccionPollo
             " PD.CANTIDAD AS CANTIDAD, PD.COSTO AS COSTO, " & vbCrLf & _
             " (PD.CANTIDAD * PD.COSTO) AS COSTOTOTAL, " & vbCrLf & _
             " PD.CODMONEDA, RTRIM(M.NUMMONEDA) AS MONEDA, PD.COTIZACION1, LINEANUMERO " & vbCrLf & _
-            " FROM PRODUCCIONPOLLODETALLE PD INNER JOIN MONEDA M ON M.CODMONEDA = PD.CODMONEDA " & vbCrLf & _
+            " FROM " & tablaProduccion & "DETALLE PD INNER JOIN MONEDA M ON M.CODMONEDA = PD.CODMONEDA " & vbCrLf & _
             " INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = PD.CODPRODUCTO " & vbCrLf & _
             " INNER JOIN COMPRAS C ON PD.CODCOMPRA = C.CODCOMPRA " & vbCrLf & _
             " INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = C.CODCOMPROBANTE " & vbCrLf & _
@@ -229,7 +229,7 @@ Public Class ProduccionPollo
             " PD.CANTIDAD AS CANTIDAD, PD.COSTO AS COSTO, " & vbCrLf & _
             " (PD.CANTIDAD * PD.COSTO) AS COSTOTOTAL, " & vbCrLf & _
             " PD.CODMONEDA, RTRIM(M.NUMMONEDA) AS MONEDA, PD.COTIZACION1, LINEANUMERO " & vbCrLf & _
-            " FROM PRODUCCIONPOLLODETALLE PD INNER JOIN MONEDA M ON M.CODMONEDA = PD.CODMONEDA " & vbCrLf & _
+            " FROM " & tablaProduccion & "DETALLE PD INNER JOIN MONEDA M ON M.CODMONEDA = PD.CODMONEDA " & vbCrLf & _
             " INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = PD.CODPRODUCTO " & vbCrLf & _
             " INNER JOIN AJUSTE A ON PD.CODAJUSTE = A.CODAJUSTE " & vbCrLf & _
             " INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = A.CODCOMPROBANTE " & vbCrLf & _
@@ -245,7 +245,7 @@ Public Class ProduccionPollo
             " PD.CANTIDAD AS CANTIDAD, PD.COSTO AS COSTO, " & vbCrLf & _
             " (PD.CANTIDAD * PD.COSTO) AS COSTOTOTAL, " & vbCrLf & _
             " PD.CODMONEDA, RTRIM(M.NUMMONEDA) AS MONEDA, PD.COTIZACION1, LINEANUMERO " & vbCrLf & _
-            " FROM PRODUCCIONPOLLODETALLE PD INNER JOIN MONEDA M ON M.CODMONEDA = PD.CODMONEDA " & vbCrLf & _
+            " FROM " & tablaProduccion & "DETALLE PD INNER JOIN MONEDA M ON M.CODMONEDA = PD.CODMONEDA " & vbCrLf & _
             " INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = PD.CODPRODUCTO " & vbCrLf & _
             " INNER JOIN TRANFERENCIA TR ON PD.CODTRANSFERENCIA = TR.CODTRANSFERENCIA " & vbCrLf & _
             " INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = TR.CODCOMPROBANTE " & vbCrLf & _
@@ -265,7 +265,7 @@ Public Class ProduccionPollo
             " PD.CANTIDAD AS CANTIDAD, PD.COSTO AS COSTO, " & vbCrLf & _
             " (PD.CANTIDAD * PD.COSTO) AS COSTOTOTAL, " & vbCrLf & _
             " PD.CODMONEDA, RTRIM(M.NUMMONEDA) AS MONEDA, PD.COTIZACION1, LINEANUMERO " & vbCrLf & _
-            " FROM PRODUCCIONPOLLODETALLE PD INNER JOIN MONEDA M ON M.CODMONEDA = PD.CODMONEDA " & vbCrLf & _
+            " FROM " & tablaProduccion & "DETALLE PD INNER JOIN MONEDA M ON M.CODMONEDA = PD.CODMONEDA " & vbCrLf & _
             " INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = PD.CODPRODUCTO " & vbCrLf & _
             " INNER JOIN TRANFERENCIA TR ON PD.CODTRANSFERENCIA = TR.CODTRANSFERENCIA " & vbCrLf & _
             " INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = TR.CODCOMPROBANTE " & vbCrLf & _
@@ -285,7 +285,7 @@ Public Class ProduccionPollo
             " PD.CANTIDAD AS CANTIDAD, PD.COSTO AS COSTO, " & vbCrLf & _
             " (PD.CANTIDAD * PD.COSTO) AS COSTOTOTAL, " & vbCrLf & _
             " PD.CODMONEDA, RTRIM(M.NUMMONEDA) AS MONEDA, PD.COTIZACION1, LINEANUMERO " & vbCrLf & _
-            " FROM PRODUCCIONPOLLODETALLE PD INNER JOIN MONEDA M ON M.CODMONEDA = PD.CODMONEDA " & vbCrLf & _
+            " FROM " & tablaProduccion & "DETALLE PD INNER JOIN MONEDA M ON M.CODMONEDA = PD.CODMONEDA " & vbCrLf & _
             " INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = PD.CODPRODUCTO " & vbCrLf & _
             " INNER JOIN TRANFERENCIA TR ON PD.CODTRANSFERENCIA = TR.CODTRANSFERENCIA " & vbCrLf & _
             " INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = TR.CODCOMPROBANTE " & vbCrLf & _
@@ -316,7 +316,7 @@ Public Class ProduccionPollo
             Dim dt As New DataTable
             Dim r As Integer
             sql = ""
-            sql = "SELECT CODAJUSTE, CODPRODUCTO, CANTIDAD FROM PRODUCCIONPOLLODETALLE WHERE CODAJUSTE IS NOT NULL AND CODPRODUCCION = " & codProduccion
+            sql = "SELECT CODAJUSTE, CODPRODUCTO, CANTIDAD FROM " & tablaProduccion & "DETALLE WHERE CODAJUSTE IS NOT NULL AND CODPRODUCCION = " & codProduccion
             dt.Clear()
             cmd.CommandText = sql
             da = New SqlDataAdapter(cmd)
@@ -330,7 +330,7 @@ Public Class ProduccionPollo
             End If
 
             sql = ""
-            sql = "SELECT CODDEVOLUCIONCOMPRA AS CODDEVOLUCION, CODPRODUCTO, CANTIDAD FROM PRODUCCIONPOLLODETALLE WHERE CODDEVOLUCIONCOMPRA IS NOT NULL AND CODPRODUCCION = " & codProduccion
+            sql = "SELECT CODDEVOLUCIONCOMPRA AS CODDEVOLUCION, CODPRODUCTO, CANTIDAD FROM " & tablaProduccion & "DETALLE WHERE CODDEVOLUCIONCOMPRA IS NOT NULL AND CODPRODUCCION = " & codProduccion
             dt.Clear()
             cmd.CommandText = sql
             da = New SqlDataAdapter(cmd)
@@ -344,7 +344,7 @@ Public Class ProduccionPollo
             End If
 
             sql = ""
-            sql = "SELECT CODTRANSFERENCIA, CODPRODUCTO, CANTIDAD FROM PRODUCCIONPOLLODETALLE WHERE CODTRANSFERENCIA IS NOT NULL AND CODPRODUCTO = " & CODPOLLO & " AND CODPRODUCCION = " & codProduccion
+            sql = "SELECT CODTRANSFERENCIA, CODPRODUCTO, CANTIDAD FROM " & tablaProduccion & "DETALLE WHERE CODTRANSFERENCIA IS NOT NULL AND CODPRODUCTO = " & CODPOLLO & " AND CODPRODUCCION = " & codProduccion
             dt.Clear()
             cmd.CommandText = sql
             da = New SqlDataAdapter(cmd)
@@ -359,12 +359,12 @@ Public Class ProduccionPollo
             End If
 
             sql = ""
-            sql = "DELETE FROM PRODUCCIONPOLLODETALLE WHERE CODPRODUCCION = " & codProduccion
+            sql = "DELETE FROM " & tablaProduccion & "DETALLE WHERE CODPRODUCCION = " & codProduccion
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
             sql = ""
-            sql = "DELETE FROM PRODUCCIONPOLLO WHERE CODPRODUCCION = " & codProduccion
+            sql = "DELETE FROM " & tablaProduccion & " WHERE CODPRODUCCION = " & codProduccion
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
@@ -415,7 +415,7 @@ Public Class ProduccionPollo
             cmd.ExecuteNonQuery()
 
             sql = ""
-            sql = "UPDATE PRODUCCIONPOLLO SET CANTIDADDEVUELTA = CANTIDADDEVUELTA - @cantidad, CANTIDADACTUAL = CANTIDADACTUAL + @cantidad  WHERE CODPRODUCCION = " & codProduccion
+            sql = "UPDATE " & tablaProduccion & " SET CANTIDADDEVUELTA = CANTIDADDEVUELTA - @cantidad, CANTIDADACTUAL = CANTIDADACTUAL + @cantidad  WHERE CODPRODUCCION = " & codProduccion
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
@@ -431,7 +431,7 @@ Public Class ProduccionPollo
             cmd.ExecuteNonQuery()
 
             sql = ""
-            sql = "DELETE FROM PRODUCCIONPOLLODETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODDEVOLUCIONCOMPRA = " & codDevolucionCompra
+            sql = "DELETE FROM " & tablaProduccion & "DETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODDEVOLUCIONCOMPRA = " & codDevolucionCompra
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
@@ -468,15 +468,15 @@ Public Class ProduccionPollo
 
             Try
                 sql = ""
-                sql = "UPDATE PRODUCCIONPOLLO SET COSTOACTUAL = COSTOACTUAL - " & _
-                "(SELECT SUM((CANTIDAD * COSTO / CANTIDADFECHA)) FROM PRODUCCIONPOLLODETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODCOMPRA = " & codCompra & ")" & _
+                sql = "UPDATE " & tablaProduccion & " SET COSTOACTUAL = COSTOACTUAL - " & _
+                "(SELECT SUM((CANTIDAD * COSTO / CANTIDADFECHA)) FROM " & tablaProduccion & "DETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODCOMPRA = " & codCompra & ")" & _
                 "WHERE CODPRODUCCION = " & codProduccion
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
 
                 sql = ""
                 sql = "UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE - " & _
-                "(SELECT SUM((CANTIDAD * COSTO / CANTIDADFECHA)) FROM PRODUCCIONPOLLODETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODCOMPRA = " & codCompra & ")" & _
+                "(SELECT SUM((CANTIDAD * COSTO / CANTIDADFECHA)) FROM " & tablaProduccion & "DETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODCOMPRA = " & codCompra & ")" & _
                 "WHERE CODPRODUCTO = " & CODPOLLITO & " AND CODSUCLOTE = " & codsucLote & " AND CODSUCURSAL = " & codSucursal
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
@@ -484,7 +484,7 @@ Public Class ProduccionPollo
                 MsgBox("Este gasto no será tenido en cuenta para reponer el costo debido a que no hay pollitos en producción", MsgBoxStyle.Information, "Elimar línea")
             End Try
             sql = ""
-            sql = "DELETE FROM PRODUCCIONPOLLODETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODCOMPRA = " & codCompra
+            sql = "DELETE FROM " & tablaProduccion & "DETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODCOMPRA = " & codCompra
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
@@ -520,15 +520,15 @@ Public Class ProduccionPollo
         Try
             Try
                 sql = ""
-                sql = "UPDATE PRODUCCIONPOLLO SET COSTOACTUAL = COSTOACTUAL - " & _
-                "(SELECT SUM((CANTIDAD * COSTO / CANTIDADFECHA)) FROM PRODUCCIONPOLLODETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODTRANSFERENCIA = " & codTransferencia & ")" & _
+                sql = "UPDATE " & tablaProduccion & " SET COSTOACTUAL = COSTOACTUAL - " & _
+                "(SELECT SUM((CANTIDAD * COSTO / CANTIDADFECHA)) FROM " & tablaProduccion & "DETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODTRANSFERENCIA = " & codTransferencia & ")" & _
                 "WHERE CODPRODUCCION = " & codProduccion
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
 
                 sql = ""
                 sql = "UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE - " & _
-                "(SELECT SUM((CANTIDAD * COSTO / CANTIDADFECHA)) FROM PRODUCCIONPOLLODETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODTRANSFERENCIA = " & codTransferencia & ")" & _
+                "(SELECT SUM((CANTIDAD * COSTO / CANTIDADFECHA)) FROM " & tablaProduccion & "DETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODTRANSFERENCIA = " & codTransferencia & ")" & _
                 "WHERE CODPRODUCTO = " & CODPOLLITO & "  AND CODSUCLOTE = " & codsucLote & " AND CODSUCURSAL = " & codSucursal
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
@@ -537,7 +537,7 @@ Public Class ProduccionPollo
             End Try
 
             sql = ""
-            sql = "DELETE FROM PRODUCCIONPOLLODETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODTRANSFERENCIA = " & codTransferencia
+            sql = "DELETE FROM " & tablaProduccion & "DETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODTRANSFERENCIA = " & codTransferencia
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
@@ -584,7 +584,7 @@ Public Class ProduccionPollo
             cmd.ExecuteNonQuery()
 
             sql = ""
-            sql = "UPDATE PRODUCCIONPOLLO SET CANTIDADMUERTA = CANTIDADMUERTA - @cantidad, CANTIDADACTUAL = CANTIDADACTUAL + @cantidad  WHERE CODPRODUCCION = " & codProduccion
+            sql = "UPDATE " & tablaProduccion & " SET CANTIDADMUERTA = CANTIDADMUERTA - @cantidad, CANTIDADACTUAL = CANTIDADACTUAL + @cantidad  WHERE CODPRODUCCION = " & codProduccion
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
@@ -600,7 +600,7 @@ Public Class ProduccionPollo
             cmd.ExecuteNonQuery()
 
             sql = ""
-            sql = "DELETE FROM PRODUCCIONPOLLODETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODAJUSTE = " & codAjuste
+            sql = "DELETE FROM " & tablaProduccion & "DETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODAJUSTE = " & codAjuste
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
@@ -647,7 +647,7 @@ Public Class ProduccionPollo
             cmd.ExecuteNonQuery()
 
             sql = ""
-            sql = "UPDATE PRODUCCIONPOLLO SET CANTIDADACTUAL = CANTIDADACTUAL - @cantidad" & _
+            sql = "UPDATE " & tablaProduccion & " SET CANTIDADACTUAL = CANTIDADACTUAL - @cantidad" & _
             "   , CANTIDADCOMPRADA = CANTIDADCOMPRADA - @cantidad" & _
             "   WHERE CODPRODUCCION = " & codProduccion
             cmd.CommandText = sql
@@ -665,7 +665,7 @@ Public Class ProduccionPollo
             cmd.ExecuteNonQuery()
 
             sql = ""
-            sql = "DELETE FROM PRODUCCIONPOLLODETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODAJUSTE = " & codAjuste
+            sql = "DELETE FROM " & tablaProduccion & "DETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODAJUSTE = " & codAjuste
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
@@ -702,21 +702,21 @@ Public Class ProduccionPollo
         Try
 
             sql = ""
-            sql = "UPDATE PRODUCCIONPOLLO SET COSTOACTUAL = COSTOACTUAL - " & _
-            "(SELECT SUM((CANTIDAD * COSTO / CANTIDADFECHA)) FROM PRODUCCIONPOLLODETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODTRANSFERENCIA = " & codTransferencia & ")" & _
+            sql = "UPDATE " & tablaProduccion & " SET COSTOACTUAL = COSTOACTUAL - " & _
+            "(SELECT SUM((CANTIDAD * COSTO / CANTIDADFECHA)) FROM " & tablaProduccion & "DETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODTRANSFERENCIA = " & codTransferencia & ")" & _
             "WHERE CODPRODUCCION = " & codProduccion
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
             sql = ""
             sql = "UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE - " & _
-            "(SELECT SUM((CANTIDAD * COSTO / CANTIDADFECHA)) FROM PRODUCCIONPOLLODETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODTRANSFERENCIA = " & codTransferencia & ")" & _
+            "(SELECT SUM((CANTIDAD * COSTO / CANTIDADFECHA)) FROM " & tablaProduccion & "DETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODTRANSFERENCIA = " & codTransferencia & ")" & _
             "WHERE CODPRODUCTO = " & CODPOLLITO & " AND CODSUCLOTE = " & codsucLote & " AND CODSUCURSAL = " & codSucursal
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
             sql = ""
-            sql = "DELETE FROM PRODUCCIONPOLLODETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODTRANSFERENCIA = " & codTransferencia
+            sql = "DELETE FROM " & tablaProduccion & "DETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODTRANSFERENCIA = " & codTransferencia
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
@@ -776,7 +776,7 @@ Public Class ProduccionPollo
             cmd.ExecuteNonQuery()
 
             sql = ""
-            sql = "UPDATE PRODUCCIONPOLLO SET CANTIDADTRANSFERIDA = CANTIDADTRANSFERIDA - @cantidad WHERE CODPRODUCCION = " & codProduccion
+            sql = "UPDATE " & tablaProduccion & " SET CANTIDADTRANSFERIDA = CANTIDADTRANSFERIDA - @cantidad WHERE CODPRODUCCION = " & codProduccion
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
@@ -793,7 +793,7 @@ Public Class ProduccionPollo
             End If
 
             sql = ""
-            sql = "DELETE FROM PRODUCCIONPOLLODETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODTRANSFERENCIA = " & codTransferencia
+            sql = "DELETE FROM " & tablaProduccion & "DETALLE WHERE CODPRODUCCION = " & codProduccion & " AND CODTRANSFERENCIA = " & codTransferencia
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
@@ -840,13 +840,13 @@ Public Class ProduccionPollo
             cmd.Parameters.AddWithValue("@codLote", Long.Parse(codLote.Trim(), System.Globalization.CultureInfo.InvariantCulture))
 
             sql = ""
-            sql = " UPDATE PRODUCCIONPOLLO SET CANTIDADACTUAL = CANTIDADACTUAL - @cantidad" & _
+            sql = " UPDATE " & tablaProduccion & " SET CANTIDADACTUAL = CANTIDADACTUAL - @cantidad" & _
                 "       WHERE CODPRODUCCION = " & codProduccion
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
             If fecha.Equals("") = False Then
                 sql = ""
-                sql = " UPDATE PRODUCCIONPOLLO SET FECHAFIN = @fecha" & _
+                sql = " UPDATE " & tablaProduccion & " SET FECHAFIN = @fecha" & _
                     "       WHERE CODPRODUCCION = " & codProduccion
                 cmd.CommandText = sql
                 cmd.Parameters.AddWithValue("@fecha", fecha)
@@ -1026,7 +1026,7 @@ Public Class ProduccionPollo
         cmd.Transaction = myTrans
         Try
             sql = ""
-            sql = "UPDATE PRODUCCIONPOLLO SET FECHAFIN = NULL WHERE CODPRODUCCION = " & codProduccion
+            sql = "UPDATE " & tablaProduccion & " SET FECHAFIN = NULL WHERE CODPRODUCCION = " & codProduccion
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
@@ -1034,7 +1034,7 @@ Public Class ProduccionPollo
             cmd.Parameters.AddWithValue("@cantidad", Numero(cantidad))
 
             sql = ""
-            sql = "UPDATE PRODUCCIONPOLLO SET CANTIDADACTUAL = @cantidad WHERE CODPRODUCCION = " & codProduccion
+            sql = "UPDATE " & tablaProduccion & " SET CANTIDADACTUAL = @cantidad WHERE CODPRODUCCION = " & codProduccion
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
@@ -1079,7 +1079,7 @@ Public Class ProduccionPollo
         cmd.Transaction = myTrans
         Try
             sql = ""
-            sql = "UPDATE PRODUCCIONPOLLO SET FECHAFIN = NULL WHERE CODPRODUCCION = " & codProduccion
+            sql = "UPDATE " & tablaProduccion & " SET FECHAFIN = NULL WHERE CODPRODUCCION = " & codProduccion
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
@@ -1123,7 +1123,7 @@ Public Class ProduccionPollo
             cmd.Parameters.AddWithValue("@codsucLote", Long.Parse(codsucLote.Trim(), System.Globalization.CultureInfo.InvariantCulture))
 
             sql = ""
-            sql = " UPDATE PRODUCCIONPOLLO SET CANTIDADACTUAL = CANTIDADACTUAL + @cantidad" & _
+            sql = " UPDATE " & tablaProduccion & " SET CANTIDADACTUAL = CANTIDADACTUAL + @cantidad" & _
                 "       WHERE CODPRODUCCION = " & codProduccion
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()

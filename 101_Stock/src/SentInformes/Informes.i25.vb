@@ -345,5 +345,45 @@ Partial Public Class Informes
         reporte.PrintToPrinter(Math.Max(1, copias), False, 0, 0)
     End Sub
 
+    ''' <summary>
+    ''' The card of a production (Producción actual de Gallinas): its header as the screen shows it
+    ''' (number, branch, lot, product, dates, quantities, currency and costs) and its movements (DETALLE).
+    ''' </summary>
+    Public Function infProduccionActualPolloDetalle(ByVal produccion As String, ByVal sucursal As String, ByVal lote As String, ByVal producto As String, ByVal inicio As String,
+                                                    ByVal fin As String, ByVal comprada As String, ByVal devuelta As String, ByVal muerta As String, ByVal transferida As String,
+                                                    ByVal aTransferir As String, ByVal enProduccion As String, ByVal moneda As String, ByVal costoInicial As String,
+                                                    ByVal variacion As String, ByVal costoProduccion As String, ByVal costoTotal As String, ByVal costoCompra As String,
+                                                    ByVal costoDevolucion As String, ByVal costoGastos As String, ByVal costoBalanceados As String, ByVal costoMortandad As String,
+                                                    ByVal costoTotalProduccion As String, ByVal detalle As DataTable) As DataSet
+        Return FichaProduccion({"PRODUCCION", "SUCURSAL", "LOTE", "PRODUCTO", "FECHAINICIO", "FECHAFIN", "CANTIDADCOMPRADA", "CANTIDADDEVUELTA", "CANTIDADMUERTA",
+                                "CANTIDADTRANSFERIDA", "CANTIDADATRANSFERIR", "CANTIDADACTUAL", "MONEDA", "COSTOINICIAL", "VARIACIONCOSTO", "COSTOACTUAL", "COSTOTOTAL",
+                                "COSTOCOMPRA", "COSTODEVOLUCION", "COSTOGASTOS", "COSTOBALANCEADOS", "COSTOMORTANDAD", "COSTOTOTALPRODUCCION"},
+                               {produccion, sucursal, lote, producto, inicio, fin, comprada, devuelta, muerta, transferida, aTransferir, enProduccion, moneda, costoInicial,
+                                variacion, costoProduccion, costoTotal, costoCompra, costoDevolucion, costoGastos, costoBalanceados, costoMortandad, costoTotalProduccion}, detalle)
+    End Function
+
+    ''' <summary>The card of a finished production (Producción finalizada de Gallinas), as infProduccionActualPolloDetalle without the returns.</summary>
+    Public Function infProduccionFinalizadaPolloDetalle(ByVal produccion As String, ByVal sucursal As String, ByVal lote As String, ByVal producto As String, ByVal inicio As String,
+                                                        ByVal fin As String, ByVal comprada As String, ByVal muerta As String, ByVal transferida As String,
+                                                        ByVal aTransferir As String, ByVal enProduccion As String, ByVal moneda As String, ByVal costoInicial As String,
+                                                        ByVal variacion As String, ByVal costoProduccion As String, ByVal costoTotal As String, ByVal costoCompra As String,
+                                                        ByVal costoGastos As String, ByVal costoBalanceados As String, ByVal costoMortandad As String,
+                                                        ByVal costoTotalProduccion As String, ByVal detalle As DataTable) As DataSet
+        Return FichaProduccion({"PRODUCCION", "SUCURSAL", "LOTE", "PRODUCTO", "FECHAINICIO", "FECHAFIN", "CANTIDADCOMPRADA", "CANTIDADMUERTA", "CANTIDADTRANSFERIDA",
+                                "CANTIDADATRANSFERIR", "CANTIDADACTUAL", "MONEDA", "COSTOINICIAL", "VARIACIONCOSTO", "COSTOACTUAL", "COSTOTOTAL", "COSTOCOMPRA", "COSTOGASTOS",
+                                "COSTOBALANCEADOS", "COSTOMORTANDAD", "COSTOTOTALPRODUCCION"},
+                               {produccion, sucursal, lote, producto, inicio, fin, comprada, muerta, transferida, aTransferir, enProduccion, moneda, costoInicial, variacion,
+                                costoProduccion, costoTotal, costoCompra, costoGastos, costoBalanceados, costoMortandad, costoTotalProduccion}, detalle)
+    End Function
+
+    Private Function FichaProduccion(ByVal columnas As String(), ByVal valores As String(), ByVal detalle As DataTable) As DataSet
+        Dim cabecera As New DataTable
+        For Each columna As String In columnas
+            cabecera.Columns.Add(columna, GetType(String))
+        Next
+        cabecera.Rows.Add(valores)
+        Return Hoja(cabecera, detalle)
+    End Function
+
 End Class
 End Namespace
