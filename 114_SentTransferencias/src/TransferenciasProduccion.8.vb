@@ -17,18 +17,6 @@ Partial Public Class TransferenciasProduccion
                                                 ByVal detalles As DataTable, _
                                                 ByVal actualizarProduccionProducto As Boolean, _
                                                 ByVal CODPOLLITO As Long, ByVal CODPOLLO As Long, ByVal CodLoteOrigen As String, ByVal CodLoteDestino As String) As Boolean
-        Return ActualizarFinalizada("PRODUCCIONGALLINA", codTransferencias, codMoneda, codUsuario, codEmpresa, SucursalOrigen, SucursalDestino, fecha, cotizacion1, cotizacion2,
-                                    detalles, actualizarProduccionProducto, CODPOLLITO, CODPOLLO, CodLoteOrigen, CodLoteDestino)
-    End Function
-
-    ''' <summary>The same for the finished production of tabla (PRODUCCIONGALLINA or PRODUCCIONPOLLO) and its detail table.</summary>
-    Private Function ActualizarFinalizada(ByVal tabla As String, ByVal codTransferencias As Long, ByVal codMoneda As Long, ByVal codUsuario As Long, _
-                                                 ByVal codEmpresa As Long, ByVal SucursalOrigen As Integer, _
-                                                ByVal SucursalDestino As Integer, ByVal fecha As String, _
-                                                ByVal cotizacion1 As String, ByVal cotizacion2 As String, _
-                                                ByVal detalles As DataTable, _
-                                                ByVal actualizarProduccionProducto As Boolean, _
-                                                ByVal CODPOLLITO As Long, ByVal CODPOLLO As Long, ByVal CodLoteOrigen As String, ByVal CodLoteDestino As String) As Boolean
         ' The connection must be open before BeginTransaction, and cmd must be bound to that
         ' transaction. Otherwise its statements would run outside the rollback scope.
         ser.Abrir(sqlc)
@@ -59,20 +47,20 @@ Partial Public Class TransferenciasProduccion
                 ' Any other value must parse as Long; if it doesn't, the exception rolls the
                 ' transaction back.
                 If CodLoteOrigen <> "NULL" Then
-                    codProduccion = funcion.Validar_Tabla("CODPRODUCCION", tabla, _
+                    codProduccion = funcion.Validar_Tabla("CODPRODUCCION", "PRODUCCIONGALLINA", _
                                                           "CODSUCLOTE = " & Long.Parse(CodLoteOrigen) & " AND CODSUCURSAL", SucursalOrigen, codEmpresa)
                 Else
-                    codProduccion = funcion.Validar_Tabla("CODPRODUCCION", tabla, _
+                    codProduccion = funcion.Validar_Tabla("CODPRODUCCION", "PRODUCCIONGALLINA", _
                                                           "CODSUCLOTE IS NULL AND CODSUCURSAL", SucursalOrigen, codEmpresa)
                 End If
 
 
                 ' Detail lines continue from the last LINEANUMERO of this production and advance
                 ' once per row in the loop.
-                nLineas = funcion.Validar_Tabla("LINEANUMERO + 1", tabla & "DETALLE", _
+                nLineas = funcion.Validar_Tabla("LINEANUMERO + 1", "PRODUCCIONGALLINADETALLE", _
                                                  "CODPRODUCCION = " & codProduccion & " ---", codProduccion, codEmpresa)
 
-                Dim nc As Decimal = funcion.Descripcion_Tabla("''), (CANTIDADACTUAL", tabla, _
+                Dim nc As Decimal = funcion.Descripcion_Tabla("''), (CANTIDADACTUAL", "PRODUCCIONGALLINA", _
                                     "CODPRODUCCION", codProduccion, codEmpresa)
                 '---Actualización del pollo Actual
                 For i = 0 To detalles.Rows.Count - 1
@@ -95,7 +83,7 @@ Partial Public Class TransferenciasProduccion
                         sCostoActual = sCostoActual.Replace(",", ".")
 
                         sql = ""
-                        sql = " INSERT INTO " & tabla & "DETALLE(CODPRODUCCION, LINEANUMERO, CODCOMPRA," & _
+                        sql = " INSERT INTO PRODUCCIONGALLINADETALLE(CODPRODUCCION, LINEANUMERO, CODCOMPRA," & _
        "        CODTRANSFERENCIA, CODAJUSTE, " & vbCrLf & _
        "       FECHA, CANTIDAD, COSTO, CODMONEDA, COTIZACION1, COTIZACION2, CODPRODUCTO, CANTIDADFECHA) " & vbCrLf & _
        "       VALUES(" & codProduccion & ", " & nLineas & ", NULL, " & codTransferencias & ", NULL, " & vbCrLf & _
@@ -105,14 +93,14 @@ Partial Public Class TransferenciasProduccion
                         ' both UPDATEs go to the server as one batch.
                         If CodLoteDestino <> "NULL" Then
                             sql = sql + _
-           " UPDATE " & tabla & " SET CANTIDADTRANSFERIDA = CANTIDADTRANSFERIDA + " & sCantidad & _
+           " UPDATE PRODUCCIONGALLINA SET CANTIDADTRANSFERIDA = CANTIDADTRANSFERIDA + " & sCantidad & _
            "       WHERE CODPRODUCCION = " & codProduccion & vbCrLf & _
            "       UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = " & sCostoPromedio & vbCrLf & _
            "       WHERE CODPRODUCTO = " & CODPOLLO & vbCrLf & _
            "       AND CODSUCLOTE = @CODLOTEDESTINO  AND CODSUCURSAL = " & SucursalDestino
                         Else
                             sql = sql + _
-          " UPDATE " & tabla & " SET CANTIDADTRANSFERIDA = CANTIDADTRANSFERIDA + " & sCantidad & _
+          " UPDATE PRODUCCIONGALLINA SET CANTIDADTRANSFERIDA = CANTIDADTRANSFERIDA + " & sCantidad & _
           "       WHERE CODPRODUCCION = " & codProduccion & vbCrLf & _
           "       UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = " & sCostoPromedio & vbCrLf & _
           "       WHERE CODPRODUCTO = " & CODPOLLO & vbCrLf & _
