@@ -383,5 +383,52 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Planillas de caja (the cash registers' and branches' sheets) "
+
+    ''' <summary>
+    ''' Planilla de Rendición de Caja: what came into the register (CI, CAJAINGRESOS), what went out
+    ''' (CE, CAJAEGRESOS) and the sales it collected (V, with the register's opening) on the day,
+    ''' register C and openings of the conditions, in the report currency.
+    ''' </summary>
+    Public Function infPlanillaRendicionCaja(ByVal caja As String, ByVal fecha As String, ByVal moneda As Object, ByVal desMoneda As String, ByVal cotizacion As String,
+                                             ByVal decimales As Integer, ByVal condicionesIngreso As String, ByVal condicionesEgreso As String,
+                                             ByVal condicionesVenta As String) As DataSet
+        Return LlenarInforme("PlanillaRendicionCaja", "SELECT * FROM (" &
+            "SELECT 'INGRESOS' AS CONCEPTO, CI.CODAPERTURA, ISNULL(RTRIM(CI.OBSERVACION), '') AS DESCRIPCION, " & EnMoneda("ISNULL(CI.IMPORTE, 0)", "CI") & " AS IMPORTE " &
+            "FROM CAJAINGRESOS CI INNER JOIN CAJA C ON C.NUMCAJA = CI.NUMCAJA WHERE CI.CODEMPRESA = @EMPRESA " & condicionesIngreso & " UNION ALL " &
+            "SELECT 'EGRESOS', CE.CODAPERTURA, ISNULL(RTRIM(TE.DESTIPOEGRESO), '') + ' ' + ISNULL(RTRIM(CE.OBSERVACION), ''), -" & EnMoneda("ISNULL(CE.IMPORTE, 0)", "CE") & " " &
+            "FROM CAJAEGRESOS CE INNER JOIN CAJA C ON C.NUMCAJA = CE.NUMCAJA LEFT JOIN TIPOEGRESO TE ON TE.CODTIPOEGRESO = CE.CODTIPOEGRESO WHERE CE.CODEMPRESA = @EMPRESA " & condicionesEgreso & " UNION ALL " &
+            "SELECT 'VENTAS', V.CODAPERTURA, RTRIM(V.NUMVENTA), " & EnMoneda("ISNULL(V.TOTALVENTA, 0)", "V") & " " &
+            "FROM (SELECT VE.*, CI.CODAPERTURA, CI.NUMCAJA FROM VENTAS VE INNER JOIN CAJAFACTURASCOBRADAS CF ON CF.CODVENTA = VE.CODVENTA INNER JOIN CAJAINGRESOS CI ON CI.CODINGRESO = CF.CODINGRESO) V " &
+            "INNER JOIN CAJA C ON C.NUMCAJA = V.NUMCAJA WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condicionesVenta & ") X ORDER BY CONCEPTO, CODAPERTURA",
+            ConMoneda(moneda, cotizacion, decimales, "CAJA", caja, "FECHA", fecha, "MONEDA", desMoneda))
+    End Function
+
+    ''' <summary>
+    ''' Planilla Mensual: each day's sales (V) of the branches (S) and sellers (VE) of the conditions
+    ''' by kind of sale, what the registers took in (CI, for the sales of those sellers) and, when
+    ''' condicionesDevolucion is given, the returns (D).
+    ''' </summary>
+    Public Function infPlanillaMensual(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                       ByVal condicionesVenta As String, ByVal condicionesIngreso As String, ByVal condicionesDevolucion As String) As DataSet
+        Return LlenarInforme("PlanillaMensual", "SELECT NUMSUCURSAL, DESSUCURSAL, DIA, CONVERT(VARCHAR(10), DIA, 103) AS FECHA, CONCEPTO, SUM(IMPORTE) AS IMPORTE FROM (" &
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, CAST(V.FECHAVENTA AS DATE) AS DIA, " &
+            "CASE WHEN ISNULL(V.MODALIDADPAGO, 0) = 2 THEN 'VENTAS CREDITO' ELSE 'VENTAS CONTADO' END AS CONCEPTO, ISNULL(V.TOTALVENTA, 0) AS IMPORTE " &
+            "FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = V.CODVENDEDOR " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condicionesVenta & " UNION ALL " &
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL), CAST(CI.FECINGRESO AS DATE), 'COBRANZAS', ISNULL(CI.IMPORTE, 0) " &
+            "FROM CAJAINGRESOS CI INNER JOIN CAJA C ON C.NUMCAJA = CI.NUMCAJA INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
+            "LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = (SELECT TOP 1 VV.CODVENDEDOR FROM CAJAFACTURASCOBRADAS CF INNER JOIN VENTAS VV ON VV.CODVENTA = CF.CODVENTA WHERE CF.CODINGRESO = CI.CODINGRESO) " &
+            "WHERE CI.CODEMPRESA = @EMPRESA " & condicionesIngreso &
+            If(condicionesDevolucion Is Nothing, "", " UNION ALL SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL), CAST(D.FECHADEVOLUCION AS DATE), 'DEVOLUCIONES', " &
+            "-ISNULL((SELECT SUM(DD.CANTIDADDEVUELTA * DD.PRECIONETO) FROM DEVOLUCIONDETALLE DD WHERE DD.CODDEVOLUCION = D.CODDEVOLUCION), 0) " &
+            "FROM DEVOLUCION D INNER JOIN SUCURSAL S ON S.CODSUCURSAL = D.CODSUCURSALCOB LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = D.CODVENDEDOR " &
+            "WHERE D.CODEMPRESA = @EMPRESA " & condicionesDevolucion) &
+            ") X GROUP BY NUMSUCURSAL, DESSUCURSAL, DIA, CONCEPTO ORDER BY NUMSUCURSAL, DIA, CONCEPTO",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace

@@ -7,7 +7,7 @@ Imports Microsoft.Win32
 Imports API.API
 Namespace stock
 Partial Public Class RangoMovimientoVentas
-    Dim SentInformes As New Informes
+    Dim SentInformes As New SentInformes.Informes
     Dim sentFuncion As New funcion.Funcion
     Dim condiciones As String
     Dim condicionDevolucion As String

@@ -466,11 +466,11 @@ Partial Public Class RangoPlanillaRendicionCaja
 
     Private Sub txtDesdeApertura_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDesdeApertura.Validated
         ' The label gets the opening date, formatted by style 103 as dd/mm/yyyy.
-        Principal.Mensaje(Principal.funcion.descripcion_rango(Me.txtDesdeApertura, Me.lblDesdeApertura, "CODAPERTURA", "APERTURACAJA", "CONVERT(VARCHAR(10),FECHAAPERTURA,103)"))
+        Principal.Mensaje(Principal.funcion.descripcion_rango(Me.txtDesdeApertura, Me.lblDesdeApertura, "CODAPERTURA", "APERTURACAJA", "CONVERT(VARCHAR(10),FECHAAPERTURA,103)", Principal.EmpCodigo))
     End Sub
 
     Private Sub txtHastaApertura_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtHastaApertura.Validated
-        Principal.Mensaje(Principal.funcion.descripcion_rango(Me.txtHastaApertura, Me.lblHastaApertura, "CODAPERTURA", "APERTURACAJA", "CONVERT(VARCHAR(10),FECHAAPERTURA,103)"))
+        Principal.Mensaje(Principal.funcion.descripcion_rango(Me.txtHastaApertura, Me.lblHastaApertura, "CODAPERTURA", "APERTURACAJA", "CONVERT(VARCHAR(10),FECHAAPERTURA,103)", Principal.EmpCodigo))
     End Sub
 
     Private Sub txtDesdeApertura_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDesdeApertura.KeyPress

@@ -15,7 +15,7 @@ Friend Class RangoResumenCompraAProveedors
     Friend Shared ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
         Get
             If Object.ReferenceEquals(resourceMan, Nothing) Then
-                Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("Stock.RangoResumenCompraAProveedor", GetType(RangoResumenCompraAProveedor).Assembly)
+                Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("Stock.RangoResumenCompraAProveedor", GetType(RangoResumenCompraAProveedors).Assembly)
                 resourceMan = temp
             End If
             Return resourceMan
