@@ -430,5 +430,97 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Compras, IVA y maestros "
+
+    ''' <summary>
+    ''' Compras con Saldo a Favor: the purchases (C) of the suppliers (P) of condicion whose
+    ''' instalments (FACTURAPAGAR) were paid beyond their amount, with what is in the supplier's favour.
+    ''' </summary>
+    Public Function InfRamgoCompraSaldoFavor(ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                             ByVal condicion As String) As DataSet
+        Return LlenarInforme("CompraSaldoFavor", "SELECT RTRIM(P.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, '')) AS PROVEEDOR, " &
+            "RTRIM(C.NUMCOMPRA) AS NUMCOMPRA, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS FECHACOMPRA, ISNULL(C.TOTALCOMPRA, 0) AS TOTALCOMPRA, -SUM(FP.SALDOCUOTA) AS SALDOFAVOR " &
+            "FROM COMPRAS C INNER JOIN PROVEEDOR P ON P.CODPROVEEDOR = C.CODPROVEEDOR INNER JOIN FACTURAPAGAR FP ON FP.CODCOMPRA = C.CODCOMPRA " &
+            "WHERE C.CODEMPRESA = @EMPRESA " & condicion & " GROUP BY P.NUMPROVEEDOR, P.APELLIDO, P.NOMBRE, C.NUMCOMPRA, C.FECHACOMPRA, C.TOTALCOMPRA " &
+            "HAVING SUM(FP.SALDOCUOTA) < 0 ORDER BY P.NUMPROVEEDOR, C.FECHACOMPRA",
+            "DESDEPROVEEDOR", desProveedorDesde, "HASTAPROVEEDOR", desProveedorHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Control de Bonificaciones: the lines given free (at no cost) in the purchases (C) of the
+    ''' suppliers (PRV) of condicion, with the product and the quantity.
+    ''' </summary>
+    Public Function infRangoBonificacionPrvCompra(ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal numeroDesde As String, ByVal numeroHasta As String,
+                                                  ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicion As String, ByVal codEmpresa As Long) As DataSet
+        Return LlenarInforme("BonificacionPrvCompra", "SELECT RTRIM(PRV.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(PRV.APELLIDO, '')) + ' ' + RTRIM(ISNULL(PRV.NOMBRE, '')) AS PROVEEDOR, " &
+            "RTRIM(C.NUMCOMPRA) AS NUMCOMPRA, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS FECHACOMPRA, RTRIM(PR.CODIGOBARRA) AS CODIGO, RTRIM(PR.DESPRODUCTO) AS DESCRIPCION, " &
+            "D.CANTIDADCOMPRA AS CANTIDAD FROM COMPRAS C INNER JOIN PROVEEDOR PRV ON PRV.CODPROVEEDOR = C.CODPROVEEDOR " &
+            "INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA INNER JOIN PRODUCTOS PR ON PR.CODPRODUCTO = D.CODPRODUCTO " &
+            "WHERE C.CODEMPRESA = @EMPRESA AND ISNULL(D.COSTOUNITARIO, 0) = 0 " & condicion & " ORDER BY PRV.NUMPROVEEDOR, C.FECHACOMPRA, C.NUMCOMPRA",
+            "DESDEPROVEEDOR", desProveedorDesde, "HASTAPROVEEDOR", desProveedorHasta, "DESDENUMERO", numeroDesde, "HASTANUMERO", numeroHasta,
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Ventas con IVA: the sales (V) of the branches (S) and customers (CLI) of condiciones with
+    ''' their exempt, taxed, VAT and total amounts.
+    ''' </summary>
+    Public Function infVentasIVA(ByVal codEmpresa As Long, ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                 ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("VentasIVA", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(V.NUMVENTA) AS NUMERO, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHA, " &
+            "ISNULL(RTRIM(CLI.RUC), '') AS RUC, RTRIM(ISNULL(CLI.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CLI.NOMBRE, '')) AS CLIENTE, ISNULL(V.TOTALEXENTA, 0) AS EXENTA, " &
+            "ISNULL(V.TOTALGRAVADA, 0) AS GRAVADA, ISNULL(V.TOTALIVA, 0) AS IVA, ISNULL(V.TOTALVENTA, 0) AS TOTAL " &
+            "FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN CLIENTES CLI ON CLI.CODCLIENTE = V.CODCLIENTE " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones & " ORDER BY S.NUMSUCURSAL, V.FECHAVENTA, V.NUMVENTA",
+            "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta,
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+    ''' <summary>
+    ''' Notas de Crédito con IVA: the returns (D) of the branches (S) and customers (CLI) of
+    ''' condiciones with their net and VAT amounts, from their lines.
+    ''' </summary>
+    Public Function infNCIVA(ByVal codEmpresa As Long, ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                             ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("NCIVA", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(D.NUMDEVOLUCION) AS NUMERO, CONVERT(VARCHAR(10), D.FECHADEVOLUCION, 103) AS FECHA, " &
+            "ISNULL(RTRIM(CLI.RUC), '') AS RUC, RTRIM(ISNULL(CLI.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CLI.NOMBRE, '')) AS CLIENTE, " &
+            "ISNULL(SUM(DD.CANTIDADDEVUELTA * DD.PRECIONETO), 0) AS GRAVADA, ISNULL(SUM(DD.CANTIDADDEVUELTA * DD.IVA), 0) AS IVA, " &
+            "ISNULL(SUM(DD.CANTIDADDEVUELTA * DD.PRECIOBRUTO), 0) AS TOTAL FROM DEVOLUCION D INNER JOIN SUCURSAL S ON S.CODSUCURSAL = D.CODSUCURSAL " &
+            "LEFT JOIN CLIENTES CLI ON CLI.CODCLIENTE = D.CODCLIENTE LEFT JOIN DEVOLUCIONDETALLE DD ON DD.CODDEVOLUCION = D.CODDEVOLUCION " &
+            "WHERE D.CODEMPRESA = @EMPRESA AND ISNULL(D.ESTADO, 0) <> 5 " & condiciones &
+            " GROUP BY S.NUMSUCURSAL, S.DESSUCURSAL, D.NUMDEVOLUCION, D.FECHADEVOLUCION, CLI.RUC, CLI.APELLIDO, CLI.NOMBRE ORDER BY S.NUMSUCURSAL, D.FECHADEVOLUCION, D.NUMDEVOLUCION",
+            "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta,
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+    ''' <summary>
+    ''' Máquinas Definidas: the machines (m) of the company, with their customer when one has it;
+    ''' condicion keeps those with or without one, opcion names the choice in the header.
+    ''' </summary>
+    Public Function InfRangoMaquinasDefinidas(ByVal condicion As String, ByVal opcion As String) As DataSet
+        Return LlenarInforme("MaquinasDefinidas", "SELECT RTRIM(m.NUMMAQUINA) AS NUMMAQUINA, RTRIM(m.DESMAQUINA) AS DESMAQUINA, " &
+            "ISNULL((SELECT TOP 1 RTRIM(CL.NUMCLIENTE) + ' ' + RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, '')) FROM MAQUINACLIENTE MC " &
+            "INNER JOIN CLIENTES CL ON CL.CODCLIENTE = MC.CODCLIENTE WHERE MC.CODMAQUINA = m.CODMAQUINA), '') AS CLIENTE " &
+            "FROM MAQUINA m WHERE m.CODEMPRESA = @EMPRESA " & condicion & " ORDER BY m.NUMMAQUINA", "OPCION", opcion)
+    End Function
+
+    ''' <summary>
+    ''' Proveedor por Producto: the stock (PS, also PRS) of each product (P) of its supplier (PRV) in
+    ''' the branches (S) of condicion, by the screen's order (PROVEEDOR, RUC or CODIGOBARRA).
+    ''' </summary>
+    Public Function InfProveedorProducto(ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                         ByVal condicion As String, ByVal orden As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                         ByVal codEmpresa As Long) As DataSet
+        Return LlenarInforme("ProveedorProducto", "SELECT * FROM (SELECT RTRIM(PRV.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(PRV.APELLIDO, '')) + ' ' + RTRIM(ISNULL(PRV.NOMBRE, '')) AS PROVEEDOR, " &
+            "ISNULL(RTRIM(PRV.RUC), '') AS RUC, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
+            "ISNULL(PS.CANTIDAD, 0) AS CANTIDAD FROM PRODUCTOS P INNER JOIN PROVEEDOR PRV ON PRV.CODPROVEEDOR = P.CODPROVEEDOR " &
+            "INNER JOIN PRODUCTOSUCURSAL PS ON PS.CODPRODUCTO = P.CODPRODUCTO INNER JOIN PRODUCTOSUCURSAL PRS ON PRS.CODPRODUCTO = PS.CODPRODUCTO AND PRS.CODSUCURSAL = PS.CODSUCURSAL " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PS.CODSUCURSAL WHERE P.CODEMPRESA = @EMPRESA " & condicion & ") X" & Ordenado("PROVEEDOR, CODIGOBARRA, NUMSUCURSAL", orden),
+            "DESDEPROVEEDOR", desProveedorDesde, "HASTAPROVEEDOR", desProveedorHasta, "DESDEPRODUCTO", desProductoDesde, "HASTAPRODUCTO", desProductoHasta,
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
