@@ -522,5 +522,100 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Movimientos, IVA a pagar, inventarios y reposiciones "
+
+    ''' <summary>
+    ''' Pago de IVA: for each branch of the codes desde-hasta (either may be 0 for no bound), the VAT
+    ''' of its sales (debit) and of its purchases (credit) in the dates (dd/mm/yyyy, either may be
+    ''' empty), and what is left to pay.
+    ''' </summary>
+    Public Function infRangoPAgoIVA(ByVal sucursalDesde As Object, ByVal sucursalHasta As Object, ByVal fechaDesde As String, ByVal fechaHasta As String) As DataSet
+        Dim rango As String = If(Val(sucursalDesde & "") > 0, "AND S.CODSUCURSAL >= @DESDE ", "") & If(Val(sucursalHasta & "") > 0, "AND S.CODSUCURSAL <= @HASTA ", "")
+        Dim fechas As String = If(IsDate(fechaDesde), "AND {0} >= @FECHADESDE ", "") & If(IsDate(fechaHasta), "AND {0} < DATEADD(DAY, 1, @FECHAHASTA) ", "")
+        Return LlenarInforme("PagoIVA", "SELECT NUMSUCURSAL, DESSUCURSAL, SUM(DEBITO) AS IVADEBITO, SUM(CREDITO) AS IVACREDITO, SUM(DEBITO) - SUM(CREDITO) AS IVAPAGAR FROM (" &
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(V.TOTALIVA, 0) AS DEBITO, 0 AS CREDITO FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & rango & String.Format(fechas, "V.FECHAVENTA") & " UNION ALL " &
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL), 0, ISNULL(C.TOTALIVA, 0) FROM COMPRAS C INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
+            "WHERE C.CODEMPRESA = @EMPRESA " & rango & String.Format(fechas, "C.FECHACOMPRA") & ") X GROUP BY NUMSUCURSAL, DESSUCURSAL ORDER BY NUMSUCURSAL",
+            "@DESDE", Val(sucursalDesde & ""), "@HASTA", Val(sucursalHasta & ""), "@FECHADESDE", If(IsDate(fechaDesde), CObj(CDate(fechaDesde)), DBNull.Value),
+            "@FECHAHASTA", If(IsDate(fechaHasta), CObj(CDate(fechaHasta)), DBNull.Value), "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Resumen de Movimientos: the receipts (COBRANZAS) of the branches (S) and dates of condiciones
+    ''' summed by branch and day, in the report currency.
+    ''' </summary>
+    Public Function InfResumenMovimientos(ByVal moneda As Object, ByVal desMoneda As String, ByVal cotizacion As String, ByVal decimales As Integer, ByVal sucursalDesde As String,
+                                          ByVal desSucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String,
+                                          ByVal fechaHasta As String, ByVal condiciones As String, ByVal agrupadoPor As Byte) As DataSet
+        Return LlenarInforme("ResumenMovimientos", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, CONVERT(VARCHAR(10), CB.FECHACOBRO, 103) AS FECHA, " &
+            "COUNT(*) AS RECIBOS, SUM(" & EnMoneda("ISNULL(CB.IMPORTECOBRO, 0)", "CB") & ") AS IMPORTE " &
+            "FROM COBRANZAS CB INNER JOIN SUCURSAL S ON S.CODSUCURSAL = CB.CODSUCURSAL WHERE CB.CODEMPRESA = @EMPRESA " & condiciones &
+            " GROUP BY S.NUMSUCURSAL, S.DESSUCURSAL, CB.FECHACOBRO ORDER BY S.NUMSUCURSAL, CB.FECHACOBRO",
+            ConMoneda(moneda, cotizacion, decimales, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta))
+    End Function
+
+    ''' <summary>
+    ''' Resumen de Movimientos de Clientes: the sales (V) of the branches (S), customers (CL) and
+    ''' payment (condiciones) summed by customer, in the report currency; pedido names the payment.
+    ''' </summary>
+    Public Function InfResumenMovimientosClientes(ByVal moneda As Object, ByVal desMoneda As String, ByVal cotizacion As String, ByVal decimales As Integer, ByVal sucursalDesde As String,
+                                                  ByVal desSucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String,
+                                                  ByVal fechaHasta As String, ByVal condiciones As String, ByVal desdeHasta As Byte, ByVal pedido As String) As DataSet
+        Return LlenarInforme("ResumenMovimientosClientes", "SELECT RTRIM(CL.NUMCLIENTE) AS NUMCLIENTE, RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, '')) AS CLIENTE, " &
+            "COUNT(*) AS VENTAS, SUM(" & EnMoneda("ISNULL(V.TOTALVENTA, 0)", "V") & ") AS IMPORTE " &
+            "FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL INNER JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones & " GROUP BY CL.NUMCLIENTE, CL.APELLIDO, CL.NOMBRE ORDER BY CL.NUMCLIENTE",
+            ConMoneda(moneda, cotizacion, decimales, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde,
+                      "FECHAHASTA", fechaHasta, "PEDIDO", pedido))
+    End Function
+
+    ''' <summary>
+    ''' Productos no Inventariados: the products (P) of the branches (PS, S) of condiciones that no
+    ''' inventory (I, of condicionesInventario) of their branch counted, by code (orden 0) or name.
+    ''' </summary>
+    Public Function infProductosNoInventariados(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                                ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String, ByVal titulo As Byte, ByVal orden As Byte,
+                                                ByVal condicionesInventario As String) As DataSet
+        Return LlenarInforme("ProductosNoInventariados", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, " &
+            "ISNULL(PS.CANTIDAD, 0) AS EXISTENCIA, ISNULL(CONVERT(VARCHAR(10), PS.ULTIMOINVENTARIO, 103), '') AS ULTIMOINVENTARIO " &
+            "FROM PRODUCTOSUCURSAL PS INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = PS.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PS.CODSUCURSAL " &
+            "WHERE P.CODEMPRESA = @EMPRESA " & condiciones & " AND NOT EXISTS (SELECT 1 FROM INVENTARIO I INNER JOIN INVENTARIODETALLE ID ON ID.CODINVENTARIO = I.CODINVENTARIO " &
+            "WHERE ID.CODPRODUCTO = P.CODPRODUCTO AND I.CODSUCURSAL = PS.CODSUCURSAL " & condicionesInventario & ") " &
+            "ORDER BY S.NUMSUCURSAL, " & If(orden = 0, "P.CODIGOBARRA", "P.DESPRODUCTO"),
+            "TITULO", titulo, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDEPRODUCTO", desProductoDesde, "HASTAPRODUCTO", desProductoHasta,
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Reposición de Stock Vendido: what the transfers (T) of the dates sent from the branches SO to
+    ''' the branches S, of the products (P) of the suppliers (PR) of condicion, summed by receiving
+    ''' branch and product, with the stock it holds now.
+    ''' </summary>
+    Public Function infReposicionStockVendidos(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                               ByVal desOrigenDesde As String, ByVal desOrigenHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                               ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal condicion As String, ByVal titulo As Byte) As DataSet
+        Return LlenarInforme("ReposicionStockVendidos", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, " &
+            "ISNULL(RTRIM(PR.NUMPROVEEDOR), '') AS NUMPROVEEDOR, SUM(D.CANTIDADTRANFERENCIA) AS REPUESTO, " &
+            "ISNULL((SELECT PS.CANTIDAD FROM PRODUCTOSUCURSAL PS WHERE PS.CODPRODUCTO = P.CODPRODUCTO AND PS.CODSUCURSAL = S.CODSUCURSAL), 0) AS EXISTENCIA " &
+            "FROM TRANFERENCIA T INNER JOIN TRANSFERENCIASDETALLE D ON D.CODTRANSFERENCIA = T.CODTRANSFERENCIA INNER JOIN SUCURSAL SO ON SO.CODSUCURSAL = T.CODSUCURSAL " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = T.SUCURSALDESTINO INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO LEFT JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = P.CODPROVEEDOR " &
+            "WHERE T.CODEMPRESA = @EMPRESA " & condicion & " GROUP BY S.CODSUCURSAL, S.NUMSUCURSAL, S.DESSUCURSAL, P.CODPRODUCTO, P.CODIGOBARRA, P.DESPRODUCTO, PR.NUMPROVEEDOR " &
+            "ORDER BY S.NUMSUCURSAL, P.CODIGOBARRA",
+            "TITULO", titulo, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+            "DESDEORIGEN", desOrigenDesde, "HASTAORIGEN", desOrigenHasta, "DESDEPRODUCTO", desProductoDesde, "HASTAPRODUCTO", desProductoHasta,
+            "DESDEPROVEEDOR", desProveedorDesde, "HASTAPROVEEDOR", desProveedorHasta)
+    End Function
+
+    ''' <summary>The same replenishment, as the newer screen asks for it.</summary>
+    Public Function infReposicionStockVendidosNuevo(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                                    ByVal desOrigenDesde As String, ByVal desOrigenHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                                    ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal condicion As String, ByVal titulo As Byte) As DataSet
+        Return infReposicionStockVendidos(fechaDesde, fechaHasta, desSucursalDesde, desSucursalHasta, desOrigenDesde, desOrigenHasta, desProductoDesde, desProductoHasta,
+                                          desProveedorDesde, desProveedorHasta, condicion, titulo)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
