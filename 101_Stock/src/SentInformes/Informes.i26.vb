@@ -383,5 +383,239 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Planillas de caja (the cash registers' and branches' sheets) "
+
+    ''' <summary>
+    ''' Planilla de Rendición de Caja: what came into the register (CI, CAJAINGRESOS), what went out
+    ''' (CE, CAJAEGRESOS) and the sales it collected (V, with the register's opening) on the day,
+    ''' register C and openings of the conditions, in the report currency.
+    ''' </summary>
+    Public Function infPlanillaRendicionCaja(ByVal caja As String, ByVal fecha As String, ByVal moneda As Object, ByVal desMoneda As String, ByVal cotizacion As String,
+                                             ByVal decimales As Integer, ByVal condicionesIngreso As String, ByVal condicionesEgreso As String,
+                                             ByVal condicionesVenta As String) As DataSet
+        Return LlenarInforme("PlanillaRendicionCaja", "SELECT * FROM (" &
+            "SELECT 'INGRESOS' AS CONCEPTO, CI.CODAPERTURA, ISNULL(RTRIM(CI.OBSERVACION), '') AS DESCRIPCION, " & EnMoneda("ISNULL(CI.IMPORTE, 0)", "CI") & " AS IMPORTE " &
+            "FROM CAJAINGRESOS CI INNER JOIN CAJA C ON C.NUMCAJA = CI.NUMCAJA WHERE CI.CODEMPRESA = @EMPRESA " & condicionesIngreso & " UNION ALL " &
+            "SELECT 'EGRESOS', CE.CODAPERTURA, ISNULL(RTRIM(TE.DESTIPOEGRESO), '') + ' ' + ISNULL(RTRIM(CE.OBSERVACION), ''), -" & EnMoneda("ISNULL(CE.IMPORTE, 0)", "CE") & " " &
+            "FROM CAJAEGRESOS CE INNER JOIN CAJA C ON C.NUMCAJA = CE.NUMCAJA LEFT JOIN TIPOEGRESO TE ON TE.CODTIPOEGRESO = CE.CODTIPOEGRESO WHERE CE.CODEMPRESA = @EMPRESA " & condicionesEgreso & " UNION ALL " &
+            "SELECT 'VENTAS', V.CODAPERTURA, RTRIM(V.NUMVENTA), " & EnMoneda("ISNULL(V.TOTALVENTA, 0)", "V") & " " &
+            "FROM (SELECT VE.*, CI.CODAPERTURA, CI.NUMCAJA FROM VENTAS VE INNER JOIN CAJAFACTURASCOBRADAS CF ON CF.CODVENTA = VE.CODVENTA INNER JOIN CAJAINGRESOS CI ON CI.CODINGRESO = CF.CODINGRESO) V " &
+            "INNER JOIN CAJA C ON C.NUMCAJA = V.NUMCAJA WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condicionesVenta & ") X ORDER BY CONCEPTO, CODAPERTURA",
+            ConMoneda(moneda, cotizacion, decimales, "CAJA", caja, "FECHA", fecha, "MONEDA", desMoneda))
+    End Function
+
+    ''' <summary>
+    ''' Planilla Mensual: each day's sales (V) of the branches (S) and sellers (VE) of the conditions
+    ''' by kind of sale, what the registers took in (CI, for the sales of those sellers) and, when
+    ''' condicionesDevolucion is given, the returns (D).
+    ''' </summary>
+    Public Function infPlanillaMensual(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                       ByVal condicionesVenta As String, ByVal condicionesIngreso As String, ByVal condicionesDevolucion As String) As DataSet
+        Return LlenarInforme("PlanillaMensual", "SELECT NUMSUCURSAL, DESSUCURSAL, DIA, CONVERT(VARCHAR(10), DIA, 103) AS FECHA, CONCEPTO, SUM(IMPORTE) AS IMPORTE FROM (" &
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, CAST(V.FECHAVENTA AS DATE) AS DIA, " &
+            "CASE WHEN ISNULL(V.MODALIDADPAGO, 0) = 2 THEN 'VENTAS CREDITO' ELSE 'VENTAS CONTADO' END AS CONCEPTO, ISNULL(V.TOTALVENTA, 0) AS IMPORTE " &
+            "FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = V.CODVENDEDOR " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condicionesVenta & " UNION ALL " &
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL), CAST(CI.FECINGRESO AS DATE), 'COBRANZAS', ISNULL(CI.IMPORTE, 0) " &
+            "FROM CAJAINGRESOS CI INNER JOIN CAJA C ON C.NUMCAJA = CI.NUMCAJA INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
+            "LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = (SELECT TOP 1 VV.CODVENDEDOR FROM CAJAFACTURASCOBRADAS CF INNER JOIN VENTAS VV ON VV.CODVENTA = CF.CODVENTA WHERE CF.CODINGRESO = CI.CODINGRESO) " &
+            "WHERE CI.CODEMPRESA = @EMPRESA " & condicionesIngreso &
+            If(condicionesDevolucion Is Nothing, "", " UNION ALL SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL), CAST(D.FECHADEVOLUCION AS DATE), 'DEVOLUCIONES', " &
+            "-ISNULL((SELECT SUM(DD.CANTIDADDEVUELTA * DD.PRECIONETO) FROM DEVOLUCIONDETALLE DD WHERE DD.CODDEVOLUCION = D.CODDEVOLUCION), 0) " &
+            "FROM DEVOLUCION D INNER JOIN SUCURSAL S ON S.CODSUCURSAL = D.CODSUCURSALCOB LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = D.CODVENDEDOR " &
+            "WHERE D.CODEMPRESA = @EMPRESA " & condicionesDevolucion) &
+            ") X GROUP BY NUMSUCURSAL, DESSUCURSAL, DIA, CONCEPTO ORDER BY NUMSUCURSAL, DIA, CONCEPTO",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Compras, IVA y maestros "
+
+    ''' <summary>
+    ''' Compras con Saldo a Favor: the purchases (C) of the suppliers (P) of condicion whose
+    ''' instalments (FACTURAPAGAR) were paid beyond their amount, with what is in the supplier's favour.
+    ''' </summary>
+    Public Function InfRamgoCompraSaldoFavor(ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                             ByVal condicion As String) As DataSet
+        Return LlenarInforme("CompraSaldoFavor", "SELECT RTRIM(P.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, '')) AS PROVEEDOR, " &
+            "RTRIM(C.NUMCOMPRA) AS NUMCOMPRA, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS FECHACOMPRA, ISNULL(C.TOTALCOMPRA, 0) AS TOTALCOMPRA, -SUM(FP.SALDOCUOTA) AS SALDOFAVOR " &
+            "FROM COMPRAS C INNER JOIN PROVEEDOR P ON P.CODPROVEEDOR = C.CODPROVEEDOR INNER JOIN FACTURAPAGAR FP ON FP.CODCOMPRA = C.CODCOMPRA " &
+            "WHERE C.CODEMPRESA = @EMPRESA " & condicion & " GROUP BY P.NUMPROVEEDOR, P.APELLIDO, P.NOMBRE, C.NUMCOMPRA, C.FECHACOMPRA, C.TOTALCOMPRA " &
+            "HAVING SUM(FP.SALDOCUOTA) < 0 ORDER BY P.NUMPROVEEDOR, C.FECHACOMPRA",
+            "DESDEPROVEEDOR", desProveedorDesde, "HASTAPROVEEDOR", desProveedorHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Control de Bonificaciones: the lines given free (at no cost) in the purchases (C) of the
+    ''' suppliers (PRV) of condicion, with the product and the quantity.
+    ''' </summary>
+    Public Function infRangoBonificacionPrvCompra(ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal numeroDesde As String, ByVal numeroHasta As String,
+                                                  ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicion As String, ByVal codEmpresa As Long) As DataSet
+        Return LlenarInforme("BonificacionPrvCompra", "SELECT RTRIM(PRV.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(PRV.APELLIDO, '')) + ' ' + RTRIM(ISNULL(PRV.NOMBRE, '')) AS PROVEEDOR, " &
+            "RTRIM(C.NUMCOMPRA) AS NUMCOMPRA, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS FECHACOMPRA, RTRIM(PR.CODIGOBARRA) AS CODIGO, RTRIM(PR.DESPRODUCTO) AS DESCRIPCION, " &
+            "D.CANTIDADCOMPRA AS CANTIDAD FROM COMPRAS C INNER JOIN PROVEEDOR PRV ON PRV.CODPROVEEDOR = C.CODPROVEEDOR " &
+            "INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA INNER JOIN PRODUCTOS PR ON PR.CODPRODUCTO = D.CODPRODUCTO " &
+            "WHERE C.CODEMPRESA = @EMPRESA AND ISNULL(D.COSTOUNITARIO, 0) = 0 " & condicion & " ORDER BY PRV.NUMPROVEEDOR, C.FECHACOMPRA, C.NUMCOMPRA",
+            "DESDEPROVEEDOR", desProveedorDesde, "HASTAPROVEEDOR", desProveedorHasta, "DESDENUMERO", numeroDesde, "HASTANUMERO", numeroHasta,
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Ventas con IVA: the sales (V) of the branches (S) and customers (CLI) of condiciones with
+    ''' their exempt, taxed, VAT and total amounts.
+    ''' </summary>
+    Public Function infVentasIVA(ByVal codEmpresa As Long, ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                 ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("VentasIVA", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(V.NUMVENTA) AS NUMERO, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHA, " &
+            "ISNULL(RTRIM(CLI.RUC), '') AS RUC, RTRIM(ISNULL(CLI.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CLI.NOMBRE, '')) AS CLIENTE, ISNULL(V.TOTALEXENTA, 0) AS EXENTA, " &
+            "ISNULL(V.TOTALGRAVADA, 0) AS GRAVADA, ISNULL(V.TOTALIVA, 0) AS IVA, ISNULL(V.TOTALVENTA, 0) AS TOTAL " &
+            "FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN CLIENTES CLI ON CLI.CODCLIENTE = V.CODCLIENTE " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones & " ORDER BY S.NUMSUCURSAL, V.FECHAVENTA, V.NUMVENTA",
+            "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta,
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+    ''' <summary>
+    ''' Notas de Crédito con IVA: the returns (D) of the branches (S) and customers (CLI) of
+    ''' condiciones with their net and VAT amounts, from their lines.
+    ''' </summary>
+    Public Function infNCIVA(ByVal codEmpresa As Long, ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                             ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("NCIVA", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(D.NUMDEVOLUCION) AS NUMERO, CONVERT(VARCHAR(10), D.FECHADEVOLUCION, 103) AS FECHA, " &
+            "ISNULL(RTRIM(CLI.RUC), '') AS RUC, RTRIM(ISNULL(CLI.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CLI.NOMBRE, '')) AS CLIENTE, " &
+            "ISNULL(SUM(DD.CANTIDADDEVUELTA * DD.PRECIONETO), 0) AS GRAVADA, ISNULL(SUM(DD.CANTIDADDEVUELTA * DD.IVA), 0) AS IVA, " &
+            "ISNULL(SUM(DD.CANTIDADDEVUELTA * DD.PRECIOBRUTO), 0) AS TOTAL FROM DEVOLUCION D INNER JOIN SUCURSAL S ON S.CODSUCURSAL = D.CODSUCURSAL " &
+            "LEFT JOIN CLIENTES CLI ON CLI.CODCLIENTE = D.CODCLIENTE LEFT JOIN DEVOLUCIONDETALLE DD ON DD.CODDEVOLUCION = D.CODDEVOLUCION " &
+            "WHERE D.CODEMPRESA = @EMPRESA AND ISNULL(D.ESTADO, 0) <> 5 " & condiciones &
+            " GROUP BY S.NUMSUCURSAL, S.DESSUCURSAL, D.NUMDEVOLUCION, D.FECHADEVOLUCION, CLI.RUC, CLI.APELLIDO, CLI.NOMBRE ORDER BY S.NUMSUCURSAL, D.FECHADEVOLUCION, D.NUMDEVOLUCION",
+            "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta,
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+    ''' <summary>
+    ''' Máquinas Definidas: the machines (m) of the company, with their customer when one has it;
+    ''' condicion keeps those with or without one, opcion names the choice in the header.
+    ''' </summary>
+    Public Function InfRangoMaquinasDefinidas(ByVal condicion As String, ByVal opcion As String) As DataSet
+        Return LlenarInforme("MaquinasDefinidas", "SELECT RTRIM(m.NUMMAQUINA) AS NUMMAQUINA, RTRIM(m.DESMAQUINA) AS DESMAQUINA, " &
+            "ISNULL((SELECT TOP 1 RTRIM(CL.NUMCLIENTE) + ' ' + RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, '')) FROM MAQUINACLIENTE MC " &
+            "INNER JOIN CLIENTES CL ON CL.CODCLIENTE = MC.CODCLIENTE WHERE MC.CODMAQUINA = m.CODMAQUINA), '') AS CLIENTE " &
+            "FROM MAQUINA m WHERE m.CODEMPRESA = @EMPRESA " & condicion & " ORDER BY m.NUMMAQUINA", "OPCION", opcion)
+    End Function
+
+    ''' <summary>
+    ''' Proveedor por Producto: the stock (PS, also PRS) of each product (P) of its supplier (PRV) in
+    ''' the branches (S) of condicion, by the screen's order (PROVEEDOR, RUC or CODIGOBARRA).
+    ''' </summary>
+    Public Function InfProveedorProducto(ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                         ByVal condicion As String, ByVal orden As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                         ByVal codEmpresa As Long) As DataSet
+        Return LlenarInforme("ProveedorProducto", "SELECT * FROM (SELECT RTRIM(PRV.NUMPROVEEDOR) AS NUMPROVEEDOR, RTRIM(ISNULL(PRV.APELLIDO, '')) + ' ' + RTRIM(ISNULL(PRV.NOMBRE, '')) AS PROVEEDOR, " &
+            "ISNULL(RTRIM(PRV.RUC), '') AS RUC, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
+            "ISNULL(PS.CANTIDAD, 0) AS CANTIDAD FROM PRODUCTOS P INNER JOIN PROVEEDOR PRV ON PRV.CODPROVEEDOR = P.CODPROVEEDOR " &
+            "INNER JOIN PRODUCTOSUCURSAL PS ON PS.CODPRODUCTO = P.CODPRODUCTO INNER JOIN PRODUCTOSUCURSAL PRS ON PRS.CODPRODUCTO = PS.CODPRODUCTO AND PRS.CODSUCURSAL = PS.CODSUCURSAL " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PS.CODSUCURSAL WHERE P.CODEMPRESA = @EMPRESA " & condicion & ") X" & Ordenado("PROVEEDOR, CODIGOBARRA, NUMSUCURSAL", orden),
+            "DESDEPROVEEDOR", desProveedorDesde, "HASTAPROVEEDOR", desProveedorHasta, "DESDEPRODUCTO", desProductoDesde, "HASTAPRODUCTO", desProductoHasta,
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+#End Region
+
+#Region " Movimientos, IVA a pagar, inventarios y reposiciones "
+
+    ''' <summary>
+    ''' Pago de IVA: for each branch of the codes desde-hasta (either may be 0 for no bound), the VAT
+    ''' of its sales (debit) and of its purchases (credit) in the dates (dd/mm/yyyy, either may be
+    ''' empty), and what is left to pay.
+    ''' </summary>
+    Public Function infRangoPAgoIVA(ByVal sucursalDesde As Object, ByVal sucursalHasta As Object, ByVal fechaDesde As String, ByVal fechaHasta As String) As DataSet
+        Dim rango As String = If(Val(sucursalDesde & "") > 0, "AND S.CODSUCURSAL >= @DESDE ", "") & If(Val(sucursalHasta & "") > 0, "AND S.CODSUCURSAL <= @HASTA ", "")
+        Dim fechas As String = If(IsDate(fechaDesde), "AND {0} >= @FECHADESDE ", "") & If(IsDate(fechaHasta), "AND {0} < DATEADD(DAY, 1, @FECHAHASTA) ", "")
+        Return LlenarInforme("PagoIVA", "SELECT NUMSUCURSAL, DESSUCURSAL, SUM(DEBITO) AS IVADEBITO, SUM(CREDITO) AS IVACREDITO, SUM(DEBITO) - SUM(CREDITO) AS IVAPAGAR FROM (" &
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(V.TOTALIVA, 0) AS DEBITO, 0 AS CREDITO FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & rango & String.Format(fechas, "V.FECHAVENTA") & " UNION ALL " &
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL), 0, ISNULL(C.TOTALIVA, 0) FROM COMPRAS C INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
+            "WHERE C.CODEMPRESA = @EMPRESA " & rango & String.Format(fechas, "C.FECHACOMPRA") & ") X GROUP BY NUMSUCURSAL, DESSUCURSAL ORDER BY NUMSUCURSAL",
+            "@DESDE", Val(sucursalDesde & ""), "@HASTA", Val(sucursalHasta & ""), "@FECHADESDE", If(IsDate(fechaDesde), CObj(CDate(fechaDesde)), DBNull.Value),
+            "@FECHAHASTA", If(IsDate(fechaHasta), CObj(CDate(fechaHasta)), DBNull.Value), "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Resumen de Movimientos: the receipts (COBRANZAS) of the branches (S) and dates of condiciones
+    ''' summed by branch and day, in the report currency.
+    ''' </summary>
+    Public Function InfResumenMovimientos(ByVal moneda As Object, ByVal desMoneda As String, ByVal cotizacion As String, ByVal decimales As Integer, ByVal sucursalDesde As String,
+                                          ByVal desSucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String,
+                                          ByVal fechaHasta As String, ByVal condiciones As String, ByVal agrupadoPor As Byte) As DataSet
+        Return LlenarInforme("ResumenMovimientos", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, CONVERT(VARCHAR(10), CB.FECHACOBRO, 103) AS FECHA, " &
+            "COUNT(*) AS RECIBOS, SUM(" & EnMoneda("ISNULL(CB.IMPORTECOBRO, 0)", "CB") & ") AS IMPORTE " &
+            "FROM COBRANZAS CB INNER JOIN SUCURSAL S ON S.CODSUCURSAL = CB.CODSUCURSAL WHERE CB.CODEMPRESA = @EMPRESA " & condiciones &
+            " GROUP BY S.NUMSUCURSAL, S.DESSUCURSAL, CB.FECHACOBRO ORDER BY S.NUMSUCURSAL, CB.FECHACOBRO",
+            ConMoneda(moneda, cotizacion, decimales, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta))
+    End Function
+
+    ''' <summary>
+    ''' Resumen de Movimientos de Clientes: the sales (V) of the branches (S), customers (CL) and
+    ''' payment (condiciones) summed by customer, in the report currency; pedido names the payment.
+    ''' </summary>
+    Public Function InfResumenMovimientosClientes(ByVal moneda As Object, ByVal desMoneda As String, ByVal cotizacion As String, ByVal decimales As Integer, ByVal sucursalDesde As String,
+                                                  ByVal desSucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String,
+                                                  ByVal fechaHasta As String, ByVal condiciones As String, ByVal desdeHasta As Byte, ByVal pedido As String) As DataSet
+        Return LlenarInforme("ResumenMovimientosClientes", "SELECT RTRIM(CL.NUMCLIENTE) AS NUMCLIENTE, RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, '')) AS CLIENTE, " &
+            "COUNT(*) AS VENTAS, SUM(" & EnMoneda("ISNULL(V.TOTALVENTA, 0)", "V") & ") AS IMPORTE " &
+            "FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL INNER JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones & " GROUP BY CL.NUMCLIENTE, CL.APELLIDO, CL.NOMBRE ORDER BY CL.NUMCLIENTE",
+            ConMoneda(moneda, cotizacion, decimales, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde,
+                      "FECHAHASTA", fechaHasta, "PEDIDO", pedido))
+    End Function
+
+    ''' <summary>
+    ''' Productos no Inventariados: the products (P) of the branches (PS, S) of condiciones that no
+    ''' inventory (I, of condicionesInventario) of their branch counted, by code (orden 0) or name.
+    ''' </summary>
+    Public Function infProductosNoInventariados(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                                ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String, ByVal titulo As Byte, ByVal orden As Byte,
+                                                ByVal condicionesInventario As String) As DataSet
+        Return LlenarInforme("ProductosNoInventariados", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, " &
+            "ISNULL(PS.CANTIDAD, 0) AS EXISTENCIA, ISNULL(CONVERT(VARCHAR(10), PS.ULTIMOINVENTARIO, 103), '') AS ULTIMOINVENTARIO " &
+            "FROM PRODUCTOSUCURSAL PS INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = PS.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PS.CODSUCURSAL " &
+            "WHERE P.CODEMPRESA = @EMPRESA " & condiciones & " AND NOT EXISTS (SELECT 1 FROM INVENTARIO I INNER JOIN INVENTARIODETALLE ID ON ID.CODINVENTARIO = I.CODINVENTARIO " &
+            "WHERE ID.CODPRODUCTO = P.CODPRODUCTO AND I.CODSUCURSAL = PS.CODSUCURSAL " & condicionesInventario & ") " &
+            "ORDER BY S.NUMSUCURSAL, " & If(orden = 0, "P.CODIGOBARRA", "P.DESPRODUCTO"),
+            "TITULO", titulo, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDEPRODUCTO", desProductoDesde, "HASTAPRODUCTO", desProductoHasta,
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Reposición de Stock Vendido: what the transfers (T) of the dates sent from the branches SO to
+    ''' the branches S, of the products (P) of the suppliers (PR) of condicion, summed by receiving
+    ''' branch and product, with the stock it holds now.
+    ''' </summary>
+    Public Function infReposicionStockVendidos(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                               ByVal desOrigenDesde As String, ByVal desOrigenHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                               ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal condicion As String, ByVal titulo As Byte) As DataSet
+        Return LlenarInforme("ReposicionStockVendidos", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, " &
+            "ISNULL(RTRIM(PR.NUMPROVEEDOR), '') AS NUMPROVEEDOR, SUM(D.CANTIDADTRANFERENCIA) AS REPUESTO, " &
+            "ISNULL((SELECT PS.CANTIDAD FROM PRODUCTOSUCURSAL PS WHERE PS.CODPRODUCTO = P.CODPRODUCTO AND PS.CODSUCURSAL = S.CODSUCURSAL), 0) AS EXISTENCIA " &
+            "FROM TRANFERENCIA T INNER JOIN TRANSFERENCIASDETALLE D ON D.CODTRANSFERENCIA = T.CODTRANSFERENCIA INNER JOIN SUCURSAL SO ON SO.CODSUCURSAL = T.CODSUCURSAL " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = T.SUCURSALDESTINO INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO LEFT JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = P.CODPROVEEDOR " &
+            "WHERE T.CODEMPRESA = @EMPRESA " & condicion & " GROUP BY S.CODSUCURSAL, S.NUMSUCURSAL, S.DESSUCURSAL, P.CODPRODUCTO, P.CODIGOBARRA, P.DESPRODUCTO, PR.NUMPROVEEDOR " &
+            "ORDER BY S.NUMSUCURSAL, P.CODIGOBARRA",
+            "TITULO", titulo, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+            "DESDEORIGEN", desOrigenDesde, "HASTAORIGEN", desOrigenHasta, "DESDEPRODUCTO", desProductoDesde, "HASTAPRODUCTO", desProductoHasta,
+            "DESDEPROVEEDOR", desProveedorDesde, "HASTAPROVEEDOR", desProveedorHasta)
+    End Function
+
+    ''' <summary>The same replenishment, as the newer screen asks for it.</summary>
+    Public Function infReposicionStockVendidosNuevo(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                                    ByVal desOrigenDesde As String, ByVal desOrigenHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                                    ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal condicion As String, ByVal titulo As Byte) As DataSet
+        Return infReposicionStockVendidos(fechaDesde, fechaHasta, desSucursalDesde, desSucursalHasta, desOrigenDesde, desOrigenHasta, desProductoDesde, desProductoHasta,
+                                          desProveedorDesde, desProveedorHasta, condicion, titulo)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
