@@ -26,13 +26,14 @@ Partial Public Class NotaCredito
         TextBox9.Focus()
     End Sub
 
-    ''' <summary>The note on screen: its header, the sale it returns, its totals and descriptions.</summary>
+    ''' <summary>The note on screen: its header, the sale it returns, its totals and descriptions (no general discount).</summary>
     Private Sub Limpiar()
         Vaciar(TextBox1, TextBox2, TextBox3, TextBox4, TextBox5, TextBox6, TextBox7, TextBox8, TextBox11, TextBox13,
                Label19, Label20, Label21, Label23, Label29, Label30)
         For Each caja As TxtMoneda.TxtMoneda In {TxtMoneda1, TxtMoneda2, TxtMoneda7, TxtMoneda8, TxtMoneda9, TxtMoneda10, TxtMoneda11, TxtMoneda12, TxtMoneda17, TxtMoneda26}
             caja.Text = ""
         Next
+        TxtMoneda17.Text = "0"
         existeVenta = 0
         detVentas = New DataTable("detVentas")
         chkAnulado.Checked = False
@@ -90,7 +91,7 @@ Partial Public Class NotaCredito
     ''' <summary>
     ''' The line in the boxes goes to the table: a new line, or line Linea when one was taken back
     ''' (EstadoDetalle 2). Its discount and VAT are worked out from the product's rates (the price
-    ''' holds its VAT).
+    ''' holds its VAT: 1100 at 10 % holds 100).
     ''' </summary>
     Private Sub MakeDataSet()
         Dim fila As DataRow
@@ -104,7 +105,6 @@ Partial Public Class NotaCredito
         Dim cantidad As Decimal = Val0(TxtMoneda3.Text)
         Dim precio As Decimal = Val0(TxtMoneda4.Text)
         Dim gravada As Decimal = Val0(TxtMoneda6.Text)
-        Dim coeficiente As Decimal = Val0(TxtMoneda20.Text)
         Dim descuento As Decimal = Math.Round(cantidad * precio * Val0(TxtMoneda21.Text) / 100, CInt(CANDECIMALESIMPORTE))
         fila("CodProducto") = sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text.Trim, EmpCodigo)
         fila("CodMoneda") = Val(TextBox10.Tag)
@@ -116,7 +116,7 @@ Partial Public Class NotaCredito
         fila("precioventalista") = CStr(If(precioventalista = 0, precio, precioventalista))
         fila("Exenta") = CStr(Val0(TxtMoneda5.Text))
         fila("Gravada") = CStr(gravada)
-        fila("Iva") = CStr(If(coeficiente = 0, 0, gravada - gravada / coeficiente))
+        fila("Iva") = CStr(gravada * Val0(TxtMoneda19.Text) / (100 + Val0(TxtMoneda19.Text)))
         fila("PorIva") = CStr(Val0(TxtMoneda19.Text))
         fila("PorDesc") = CStr(Val0(TxtMoneda21.Text))
         fila("Descuento") = CStr(descuento)

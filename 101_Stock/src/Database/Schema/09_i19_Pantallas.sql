@@ -37,3 +37,10 @@ CREATE TABLE CONTROLCORREO (
     FECHA VARCHAR(10), HORA VARCHAR(5)
 )
 GO
+
+-- Nota de Crédito (NotaCredito, through SentNotaCredito.NotaCredito): the note's timbrado and its kind of
+-- transaction (VENTASCONFIG's).
+CREATE TABLE DEVOLUCION (
+    CODDEVOLUCION NUMERIC(18,0) NOT NULL, NROTIMBRADO VARCHAR(20), CODTIPOTRANSACCION NUMERIC(18,0)
+)
+GO
