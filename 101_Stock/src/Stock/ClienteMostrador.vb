@@ -13,7 +13,7 @@ Partial Public Class ClienteMostrador
     Dim sentClientes As New SentClientes.Clientes
     Dim ann As New Funcion.Sistema
     Dim CargarDatos As Boolean = True
-    Dim ds As New DataSet
+    Dim ds As New DataTable
     Dim DsMover As New DataSet
     Dim codPlanCuenta As String
     Dim codZona, codCobrador, codVendedor, codTipoCliente As String
