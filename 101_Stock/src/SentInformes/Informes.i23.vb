@@ -194,5 +194,68 @@ Partial Public Class Informes
         ticket.PrintToPrinter(1, False, 0, 0)
     End Sub
 
+    ''' <summary>
+    ''' The preparation order (number numOrden) of the sale (codVenta): the sale's header, customer
+    ''' and branch, and each product of the order with its quantity sold, prepared by the order and
+    ''' prepared in all, what is still to prepare and the branch that prepares it.
+    ''' </summary>
+    Public Function InfOrdenPreparacion(ByVal codVenta As String, ByVal numOrden As String, ByVal empresa As String, ByVal path As String) As DataSet
+        Return OrdenPreparacion("OrdenPreparacion", codVenta, numOrden, empresa, "")
+    End Function
+
+    ''' <summary>The lines of the preparation order that still have something to prepare.</summary>
+    Public Function infOrdenPreparacionPendiente(ByVal codVenta As String, ByVal numOrden As String, ByVal empresa As String, ByVal path As String) As DataSet
+        Return OrdenPreparacion("OrdenPreparacionPendiente", codVenta, numOrden, empresa, "WHERE PENDIENTEPREPARAR > 0 ")
+    End Function
+
+    Private Function OrdenPreparacion(ByVal tabla As String, ByVal codVenta As String, ByVal numOrden As String, ByVal empresa As String, ByVal condicion As String) As DataSet
+        Return LlenarInforme(tabla, "SELECT * FROM (SELECT RTRIM(OPR.NUMORPREPARACION) AS NUMORPREPARACION, CONVERT(VARCHAR(10), OPR.FECHAORPREPARACION, 103) AS FECHAORPREPARACION, " &
+            "RTRIM(V.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, RTRIM(C.NUMCLIENTE) AS NUMCLIENTE, " &
+            "RTRIM(C.APELLIDO) + ' ' + RTRIM(ISNULL(C.NOMBRE, '')) AS CLIENTE, ISNULL(RTRIM(V.DIRENVIO), '') AS DIRECCION, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, " &
+            "RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, VD.CANTIDADVENTA, OPR.CANTIDAD AS CANTIDADAPREPARAR, " &
+            "(SELECT ISNULL(SUM(O.CANTIDAD), 0) FROM ORDENPREPARACION O WHERE O.CODVENTA = OPR.CODVENTA AND O.CODPRODUCTO = OPR.CODPRODUCTO) AS CANTIDADPREPARADA, " &
+            "VD.CANTIDADVENTA - (SELECT ISNULL(SUM(O.CANTIDAD), 0) FROM ORDENPREPARACION O WHERE O.CODVENTA = OPR.CODVENTA AND O.CODPRODUCTO = OPR.CODPRODUCTO) AS PENDIENTEPREPARAR, " &
+            "ISNULL(RTRIM(SP.DESSUCURSAL), '') AS DEPOSITO, @P0 AS EMPRESADES " &
+            "FROM ORDENPREPARACION OPR INNER JOIN VENTAS V ON V.CODVENTA = OPR.CODVENTA INNER JOIN VENTASDETALLE VD ON VD.CODVENTA = OPR.CODVENTA AND VD.CODPRODUCTO = OPR.CODPRODUCTO " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = OPR.CODPRODUCTO INNER JOIN CLIENTES C ON C.CODCLIENTE = V.CODCLIENTE INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "LEFT JOIN SUCURSAL SP ON SP.CODSUCURSAL = OPR.CODSUCORDENPRE " &
+            "WHERE OPR.CODEMPRESA = @EMPRESA AND OPR.CODVENTA = @VENTA AND RTRIM(OPR.NUMORPREPARACION) = @ORDEN) ORDEN " & condicion & "ORDER BY CODIGO",
+            "@VENTA", CLng(Val(codVenta)), "@ORDEN", numOrden.Trim, "@P0", empresa)
+    End Function
+
+    ''' <summary>The pasta production order (codOrden) as its printout reads it.</summary>
+    Public Function ImpOrdenProduccionPasta(ByVal codOrden As Long, ByVal decimales As Integer) As DataSet
+        Return ImpOrdenProduccion("ORDENPRODUCCIONPASTA", codOrden, decimales)
+    End Function
+
+    ''' <summary>The pre-mix production order (codOrden) as its printout reads it, as the pasta order's (ImpOrdenProduccionPasta).</summary>
+    Public Function ImpOrdenProduccionPreMezcla(ByVal codOrden As Long, ByVal decimales As Integer) As DataSet
+        Return ImpOrdenProduccion("ORDENPRODUCCIONPREMEZCLA", codOrden, decimales)
+    End Function
+
+    ''' <summary>
+    ''' A production order of the table given (its lines in &lt;tabla&gt;DETALLE, its raw materials in
+    ''' &lt;tabla&gt;MATERIAPRIMA): table OrdenProduccion, the order's header with each product to make
+    ''' (quantity, cost and total to the decimals given), and table MateriaPrima, the raw materials it
+    ''' takes from each branch.
+    ''' </summary>
+    Private Function ImpOrdenProduccion(ByVal tabla As String, ByVal codOrden As Long, ByVal decimales As Integer) As DataSet
+        Dim orden As DataSet = LlenarInforme("OrdenProduccion", "SELECT OP.CODORDENPRODUCCION, OP.NUMEROOP, CONVERT(VARCHAR(10), OP.FECHAOP, 103) AS FECHA, " &
+            "RTRIM(S.DESSUCURSAL) AS SUCURSAL, RTRIM(T.DESCOMPROBANTE) AS COMPROBANTE, RTRIM(PR.APELLIDO) + ' ' + RTRIM(PR.NOMBRE) AS PROVEEDOR, " &
+            "RTRIM(ISNULL(OP.OBSERVACION, '')) AS OBSERVACION, RTRIM(M.DESMONEDA) AS MONEDA, RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS PRODUCTO, " &
+            "OD.CANTIDAD, ROUND(OD.COSTO, @DECIMALES) AS COSTO, ROUND(OD.CANTIDAD * OD.COSTO, @DECIMALES) AS TOTAL " &
+            "FROM " & tabla & " OP INNER JOIN " & tabla & "DETALLE OD ON OD.CODORDENPRODUCCION = OP.CODORDENPRODUCCION " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = OD.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = OP.CODSUCURSAL " &
+            "INNER JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = OP.CODCOMPROBANTE INNER JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = OP.CODPROVEEDOR " &
+            "INNER JOIN MONEDA M ON M.CODMONEDA = OP.CODMONEDA WHERE OP.CODEMPRESA = @EMPRESA AND OP.CODORDENPRODUCCION = @ORDEN ORDER BY OD.CODLINEA",
+            "@ORDEN", codOrden, "@DECIMALES", decimales)
+        orden.Merge(LlenarInforme("MateriaPrima", "SELECT RTRIM(S.DESSUCURSAL) AS SUCURSAL, RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS PRODUCTO, " &
+            "MT.CANTIDAD, ROUND(MT.COSTO, @DECIMALES) AS COSTO, ROUND(MT.CANTIDAD * MT.COSTO, @DECIMALES) AS TOTAL " &
+            "FROM " & tabla & "MATERIAPRIMA MT INNER JOIN " & tabla & " OP ON OP.CODORDENPRODUCCION = MT.CODORDENPRODUCCION " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = MT.CODSUCURSAL INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = MT.CODPRODUCTOMATERIAPRIMA " &
+            "WHERE OP.CODEMPRESA = @EMPRESA AND MT.CODORDENPRODUCCION = @ORDEN", "@ORDEN", codOrden, "@DECIMALES", decimales))
+        Return orden
+    End Function
+
 End Class
 End Namespace
