@@ -617,5 +617,61 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Estadísticos "
+
+    ''' <summary>
+    ''' Estadístico de Compras por Cantidad: the quantities bought (purchases in force) of each
+    ''' product in each branch and month from fechaDesde to fechaHasta (dd/MM/yyyy); the condition
+    ''' uses C, S, P, F, L, R, CO (COLOR) and TA (TALLE).
+    ''' </summary>
+    Public Function infEstadisticoComprasCantidad(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicion As String) As DataSet
+        Return LlenarInforme("EstadisticoComprasCantidad", "SELECT RTRIM(MAX(S.DESSUCURSAL)) AS SUCURSAL, RTRIM(MAX(P.CODIGOBARRA)) AS CODIGOBARRA, RTRIM(MAX(P.DESPRODUCTO)) AS DESPRODUCTO, " &
+            "YEAR(C.FECHACOMPRA) * 100 + MONTH(C.FECHACOMPRA) AS MES, SUM(ISNULL(D.CANTIDADCOMPRA, 0)) AS CANTIDAD " &
+            "FROM COMPRAS C INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA " &
+            "LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO LEFT JOIN COLOR CO ON CO.NUMCOLOR = P.NUMCOLOR AND CO.CODEMPRESA = P.COL_CODEMPRESA " &
+            "LEFT JOIN TALLE TA ON TA.NUMTALLE = P.NUMTALLE AND TA.CODEMPRESA = P.TAL_CODEMPRESA WHERE C.CODEMPRESA = @EMPRESA " &
+            "AND C.FECHACOMPRA >= CAST(@DESDE AS DATETIME) AND C.FECHACOMPRA < DATEADD(DAY, 1, CAST(@HASTA AS DATETIME)) " & condicion &
+            " GROUP BY C.CODSUCURSAL, D.CODPRODUCTO, YEAR(C.FECHACOMPRA) * 100 + MONTH(C.FECHACOMPRA) ORDER BY SUCURSAL, DESPRODUCTO, MES",
+            "@DESDE", fechaDesde, "@HASTA", fechaHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Estadístico de Ventas por Importe: the amounts sold (sales V in force, customers CL, branch
+    ''' S of condiciones) in each month from fechaDesde to fechaHasta, by customer (porSucursal
+    ''' False) or by branch.
+    ''' </summary>
+    Public Function infEstadisticoVentasImporte(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String, ByVal porSucursal As Boolean) As DataSet
+        Dim grupo As String = If(porSucursal, "S.NUMSUCURSAL AS CODIGO, RTRIM(S.DESSUCURSAL) AS DESCRIPCION",
+                                 "RTRIM(CL.NUMCLIENTE) AS CODIGO, RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, '')) AS DESCRIPCION")
+        Return LlenarInforme("EstadisticoVentasImporte", "SELECT CODIGO, DESCRIPCION, MES, SUM(IMPORTE) AS IMPORTE FROM (" &
+            "SELECT " & grupo & ", " &
+            "YEAR(V.FECHAVENTA) * 100 + MONTH(V.FECHAVENTA) AS MES, ISNULL(V.TOTALVENTA, 0) AS IMPORTE FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "INNER JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " &
+            "AND V.FECHAVENTA >= CAST(@DESDE AS DATETIME) AND V.FECHAVENTA < DATEADD(DAY, 1, CAST(@HASTA AS DATETIME)) " & condiciones &
+            ") X GROUP BY CODIGO, DESCRIPCION, MES ORDER BY CODIGO, MES",
+            "@DESDE", fechaDesde, "@HASTA", fechaHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Estadístico Anual de Compras y Ventas: for each product (P, F, L, R of condiciones) and
+    ''' month from fechaDesde to fechaHasta, the quantities bought and sold.
+    ''' </summary>
+    Public Function infEstadisticoCompraVentaAnual(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String) As DataSet
+        Const producto As String = "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA " &
+            "LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO "
+        Return LlenarInforme("EstadisticoCompraVentaAnual", "SELECT CODIGOBARRA, DESPRODUCTO, MES, SUM(COMPRADO) AS COMPRADO, SUM(VENDIDO) AS VENDIDO FROM (" &
+            "SELECT RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, YEAR(C.FECHACOMPRA) * 100 + MONTH(C.FECHACOMPRA) AS MES, " &
+            "ISNULL(D.CANTIDADCOMPRA, 0) AS COMPRADO, 0 AS VENDIDO FROM COMPRAS C INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA " & producto &
+            "WHERE C.CODEMPRESA = @EMPRESA AND C.FECHACOMPRA >= CAST(@DESDE AS DATETIME) AND C.FECHACOMPRA < DATEADD(DAY, 1, CAST(@HASTA AS DATETIME)) " & condiciones & " UNION ALL " &
+            "SELECT RTRIM(P.CODIGOBARRA), RTRIM(P.DESPRODUCTO), YEAR(V.FECHAVENTA) * 100 + MONTH(V.FECHAVENTA), 0, ISNULL(D.CANTIDADVENTA, 0) " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA " & producto &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 AND V.FECHAVENTA >= CAST(@DESDE AS DATETIME) AND V.FECHAVENTA < DATEADD(DAY, 1, CAST(@HASTA AS DATETIME)) " & condiciones &
+            ") X GROUP BY CODIGOBARRA, DESPRODUCTO, MES ORDER BY CODIGOBARRA, MES",
+            "@DESDE", fechaDesde, "@HASTA", fechaHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
