@@ -54,3 +54,29 @@ CREATE TABLE APERTURACIERREINVENTARIO (
     FECHAFIN DATETIME
 )
 GO
+-- Entrega de Mercaderías: a delivery of a product of a sale, its user and the parcels of it.
+CREATE TABLE VENTASENTREGA (
+    CODVENTA NUMERIC(18,0) NOT NULL,
+    CODENTREGA NUMERIC(18,0),
+    CODUSUARIO NUMERIC(18,0),
+    BULTO NUMERIC(18,0),
+    FECGRA DATETIME,
+    OBSERVACION VARCHAR(200)
+)
+GO
+-- Ingreso de Producto Terminado: a purchase as SentCompra.Compra.insertar records it.
+CREATE TABLE COMPRAS (
+    CODCOMPRA NUMERIC(18,0) NOT NULL,
+    COTIZACION3 NUMERIC(18,5),
+    FACTURAS VARCHAR(200),
+    TIMBRADO VARCHAR(20),
+    TOTALCOMPRABRUTO NUMERIC(18,5),
+    FECHAFISCAL DATETIME
+)
+GO
+-- The purchases of external expenses linked to a purchase (CODCOMPRAP), which its browse sums.
+CREATE TABLE COMPRASGASTOSEXTERNOS (
+    CODCOMPRA NUMERIC(18,0) NOT NULL,
+    CODCOMPRAP NUMERIC(18,0)
+)
+GO
