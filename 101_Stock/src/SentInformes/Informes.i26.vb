@@ -673,5 +673,40 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Sistemas, usuarios y descuentos "
+
+    ''' <summary>Módulos por Sistema: the modules (M) of the systems (S) of condiciones, by system and module.</summary>
+    Public Function infModuloSistema(ByVal desSistemaDesde As String, ByVal desSistemaHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("ModuloSistema", "SELECT S.NUMSISTEMAS, RTRIM(S.DESSISTEMAS) AS DESSISTEMAS, M.CODMODULO, RTRIM(M.DESMODULO) AS DESMODULO " &
+            "FROM MODULOS M INNER JOIN SISTEMAS S ON S.CODSISTEMAS = M.CODSISTEMAS WHERE M.CODEMPRESA = @EMPRESA " & condiciones & " ORDER BY S.NUMSISTEMAS, M.CODMODULO",
+            "DESDESISTEMA", desSistemaDesde, "HASTASISTEMA", desSistemaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Permisos de Usuarios: what each user (U) may do (MODULOUSUARIO) in each module of the systems
+    ''' (S) of condiciones, 1 where it may.
+    ''' </summary>
+    Public Function infPermisosUsuario(ByVal desSistema As String, ByVal desUsuario As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("PermisosUsuario", "SELECT RTRIM(U.DESUSUARIO) AS DESUSUARIO, S.NUMSISTEMAS, RTRIM(S.DESSISTEMAS) AS DESSISTEMAS, RTRIM(M.DESMODULO) AS DESMODULO, " &
+            "ISNULL(MU.[SELECT], 0) AS CONSULTAR, ISNULL(MU.[INSERT], 0) AS INSERTAR, ISNULL(MU.[UPDATE], 0) AS MODIFICAR, ISNULL(MU.[DELETE], 0) AS ELIMINAR, " &
+            "ISNULL(MU.[PRINT], 0) AS IMPRIMIR, ISNULL(MU.ANULAR, 0) AS ANULAR FROM MODULOUSUARIO MU INNER JOIN USUARIO U ON U.CODUSUARIO = MU.CODUSUARIO " &
+            "INNER JOIN MODULOS M ON M.CODMODULO = MU.CODMODULO INNER JOIN SISTEMAS S ON S.CODSISTEMAS = M.CODSISTEMAS " &
+            "WHERE MU.CODEMPRESA = @EMPRESA " & condiciones & " ORDER BY U.DESUSUARIO, S.NUMSISTEMAS, M.DESMODULO",
+            "SISTEMA", desSistema, "USUARIO", desUsuario)
+    End Function
+
+    ''' <summary>
+    ''' Planilla Mensual de Descuentos: each day's sales (V, dates of condicionesVenta) with their
+    ''' gross amount, the discounts given and the net.
+    ''' </summary>
+    Public Function infPlanillaMensualDescuento(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicionesVenta As String) As DataSet
+        Return LlenarInforme("PlanillaMensualDescuento", "SELECT DIA, CONVERT(VARCHAR(10), DIA, 103) AS FECHA, COUNT(*) AS VENTAS, SUM(TOTAL + DESCUENTO) AS BRUTO, " &
+            "SUM(DESCUENTO) AS DESCUENTO, SUM(TOTAL) AS NETO FROM (SELECT CAST(V.FECHAVENTA AS DATE) AS DIA, ISNULL(V.TOTALVENTA, 0) AS TOTAL, " &
+            "ISNULL(V.TOTALDESCUENTO, 0) AS DESCUENTO FROM VENTAS V WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condicionesVenta & ") X " &
+            "GROUP BY DIA ORDER BY DIA", "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace

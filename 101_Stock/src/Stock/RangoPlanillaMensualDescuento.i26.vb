@@ -1,0 +1,10 @@
+Namespace stock
+Partial Public Class RangoPlanillaMensualDescuento
+
+    ''' <summary>Shows each day's sales of the dates (condicionesVenta, built by ArmarCondicion) with their discounts.</summary>
+    Private Sub infDescuento()
+        MostrarInforme(New infPlanillaMensualDescuento, informe.infPlanillaMensualDescuento(Fecha1.FechaCadena, Fecha2.FechaCadena, condicionesVenta))
+    End Sub
+
+End Class
+End Namespace
