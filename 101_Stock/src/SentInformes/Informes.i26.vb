@@ -708,5 +708,38 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Documentos anulados y pendientes "
+
+    ''' <summary>
+    ''' Facturas Pendientes con Condición: the sales (V) of the branches (S), voucher types (TC),
+    ''' numbers, dates and payment conditions (CP) of condiciones that still owe (FACTURACOBRAR), by
+    ''' branch and the screen's order (", NUMVENTA", ", APELLIDO" or ", DESCOMPROBANTE").
+    ''' </summary>
+    Public Function infFacturasPendientesCondicion(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return LlenarInforme("FacturasPendientesCondicion", "SELECT * FROM (SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(V.NUMVENTA) AS NUMVENTA, " &
+            "CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, ISNULL(RTRIM(TC.DESCOMPROBANTE), '') AS DESCOMPROBANTE, ISNULL(RTRIM(CP.DESCONDICION), '') AS CONDICION, " &
+            "ISNULL(RTRIM(CL.APELLIDO), '') AS APELLIDO, ISNULL(RTRIM(CL.NOMBRE), '') AS NOMBRE, ISNULL(V.TOTALVENTA, 0) AS TOTAL, " &
+            "(SELECT SUM(FC.SALDOCUOTA) FROM FACTURACOBRAR FC WHERE FC.CODVENTA = V.CODVENTA) AS SALDO " &
+            "FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE " &
+            "LEFT JOIN CONDICIONPAGO CP ON CP.CODCONDICION = V.CODCONDICION LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones & ") X WHERE SALDO > 0" & Ordenado("NUMSUCURSAL", If(orden, "")),
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+    ''' <summary>
+    ''' Notas de Crédito Anuladas: the returns (TRA) of the branches (SD), voucher types (T) and
+    ''' numbers of condiciones that were voided (ESTADO 1, as Inutilización leaves them).
+    ''' </summary>
+    Public Function infNotaCreditoAnulado(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("NotaCreditoAnulado", "SELECT SD.NUMSUCURSAL, RTRIM(SD.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(T.DESCOMPROBANTE), '') AS DESCOMPROBANTE, " &
+            "RTRIM(TRA.NUMDEVOLUCION) AS NUMDEVOLUCION, CONVERT(VARCHAR(10), TRA.FECHADEVOLUCION, 103) AS FECHADEVOLUCION, " &
+            "RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, '')) AS CLIENTE FROM DEVOLUCION TRA INNER JOIN SUCURSAL SD ON SD.CODSUCURSAL = TRA.CODSUCURSAL " &
+            "LEFT JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = TRA.CODCOMPROBANTE LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = TRA.CODCLIENTE " &
+            "WHERE TRA.CODEMPRESA = @EMPRESA AND TRA.ESTADO = 1 " & condiciones & " ORDER BY SD.NUMSUCURSAL, TRA.NUMDEVOLUCION",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace

@@ -405,7 +405,7 @@ Partial Public Class RangoNotaCreditoAnulado
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         Dim strPermitidos As New Object
         strPermitidos = "0123456789/" & Chr(8) & Chr(13) & Chr(42)
-        If InStr(CStr(strPermitidos), Chr(KeyAscii), 1) = 0 Then
+        If InStr(CStr(strPermitidos), Chr(KeyAscii), CompareMethod.Text) = 0 Then
             KeyAscii = 0
         Else
             If KeyAscii <> 8 Then
@@ -427,7 +427,7 @@ Partial Public Class RangoNotaCreditoAnulado
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         Dim strPermitidos As New Object
         strPermitidos = "0123456789/" & Chr(8) & Chr(13) & Chr(42)
-        If InStr(CStr(strPermitidos), Chr(KeyAscii), 1) = 0 Then
+        If InStr(CStr(strPermitidos), Chr(KeyAscii), CompareMethod.Text) = 0 Then
             KeyAscii = 0
         Else
             If KeyAscii <> 8 Then
