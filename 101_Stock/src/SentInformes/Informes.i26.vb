@@ -617,5 +617,129 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Estadísticos "
+
+    ''' <summary>
+    ''' Estadístico de Compras por Cantidad: the quantities bought (purchases in force) of each
+    ''' product in each branch and month from fechaDesde to fechaHasta (dd/MM/yyyy); the condition
+    ''' uses C, S, P, F, L, R, CO (COLOR) and TA (TALLE).
+    ''' </summary>
+    Public Function infEstadisticoComprasCantidad(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicion As String) As DataSet
+        Return LlenarInforme("EstadisticoComprasCantidad", "SELECT RTRIM(MAX(S.DESSUCURSAL)) AS SUCURSAL, RTRIM(MAX(P.CODIGOBARRA)) AS CODIGOBARRA, RTRIM(MAX(P.DESPRODUCTO)) AS DESPRODUCTO, " &
+            "YEAR(C.FECHACOMPRA) * 100 + MONTH(C.FECHACOMPRA) AS MES, SUM(ISNULL(D.CANTIDADCOMPRA, 0)) AS CANTIDAD " &
+            "FROM COMPRAS C INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA " &
+            "LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO LEFT JOIN COLOR CO ON CO.NUMCOLOR = P.NUMCOLOR AND CO.CODEMPRESA = P.COL_CODEMPRESA " &
+            "LEFT JOIN TALLE TA ON TA.NUMTALLE = P.NUMTALLE AND TA.CODEMPRESA = P.TAL_CODEMPRESA WHERE C.CODEMPRESA = @EMPRESA " &
+            "AND C.FECHACOMPRA >= CAST(@DESDE AS DATETIME) AND C.FECHACOMPRA < DATEADD(DAY, 1, CAST(@HASTA AS DATETIME)) " & condicion &
+            " GROUP BY C.CODSUCURSAL, D.CODPRODUCTO, YEAR(C.FECHACOMPRA) * 100 + MONTH(C.FECHACOMPRA) ORDER BY SUCURSAL, DESPRODUCTO, MES",
+            "@DESDE", fechaDesde, "@HASTA", fechaHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Estadístico de Ventas por Importe: the amounts sold (sales V in force, customers CL, branch
+    ''' S of condiciones) in each month from fechaDesde to fechaHasta, by customer (porSucursal
+    ''' False) or by branch.
+    ''' </summary>
+    Public Function infEstadisticoVentasImporte(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String, ByVal porSucursal As Boolean) As DataSet
+        Dim grupo As String = If(porSucursal, "S.NUMSUCURSAL AS CODIGO, RTRIM(S.DESSUCURSAL) AS DESCRIPCION",
+                                 "RTRIM(CL.NUMCLIENTE) AS CODIGO, RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, '')) AS DESCRIPCION")
+        Return LlenarInforme("EstadisticoVentasImporte", "SELECT CODIGO, DESCRIPCION, MES, SUM(IMPORTE) AS IMPORTE FROM (" &
+            "SELECT " & grupo & ", " &
+            "YEAR(V.FECHAVENTA) * 100 + MONTH(V.FECHAVENTA) AS MES, ISNULL(V.TOTALVENTA, 0) AS IMPORTE FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "INNER JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " &
+            "AND V.FECHAVENTA >= CAST(@DESDE AS DATETIME) AND V.FECHAVENTA < DATEADD(DAY, 1, CAST(@HASTA AS DATETIME)) " & condiciones &
+            ") X GROUP BY CODIGO, DESCRIPCION, MES ORDER BY CODIGO, MES",
+            "@DESDE", fechaDesde, "@HASTA", fechaHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Estadístico Anual de Compras y Ventas: for each product (P, F, L, R of condiciones) and
+    ''' month from fechaDesde to fechaHasta, the quantities bought and sold.
+    ''' </summary>
+    Public Function infEstadisticoCompraVentaAnual(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String) As DataSet
+        Const producto As String = "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA " &
+            "LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO "
+        Return LlenarInforme("EstadisticoCompraVentaAnual", "SELECT CODIGOBARRA, DESPRODUCTO, MES, SUM(COMPRADO) AS COMPRADO, SUM(VENDIDO) AS VENDIDO FROM (" &
+            "SELECT RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, YEAR(C.FECHACOMPRA) * 100 + MONTH(C.FECHACOMPRA) AS MES, " &
+            "ISNULL(D.CANTIDADCOMPRA, 0) AS COMPRADO, 0 AS VENDIDO FROM COMPRAS C INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA " & producto &
+            "WHERE C.CODEMPRESA = @EMPRESA AND C.FECHACOMPRA >= CAST(@DESDE AS DATETIME) AND C.FECHACOMPRA < DATEADD(DAY, 1, CAST(@HASTA AS DATETIME)) " & condiciones & " UNION ALL " &
+            "SELECT RTRIM(P.CODIGOBARRA), RTRIM(P.DESPRODUCTO), YEAR(V.FECHAVENTA) * 100 + MONTH(V.FECHAVENTA), 0, ISNULL(D.CANTIDADVENTA, 0) " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA " & producto &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 AND V.FECHAVENTA >= CAST(@DESDE AS DATETIME) AND V.FECHAVENTA < DATEADD(DAY, 1, CAST(@HASTA AS DATETIME)) " & condiciones &
+            ") X GROUP BY CODIGOBARRA, DESPRODUCTO, MES ORDER BY CODIGOBARRA, MES",
+            "@DESDE", fechaDesde, "@HASTA", fechaHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Sistemas, usuarios y descuentos "
+
+    ''' <summary>Módulos por Sistema: the modules (M) of the systems (S) of condiciones, by system and module.</summary>
+    Public Function infModuloSistema(ByVal desSistemaDesde As String, ByVal desSistemaHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("ModuloSistema", "SELECT S.NUMSISTEMAS, RTRIM(S.DESSISTEMAS) AS DESSISTEMAS, M.CODMODULO, RTRIM(M.DESMODULO) AS DESMODULO " &
+            "FROM MODULOS M INNER JOIN SISTEMAS S ON S.CODSISTEMAS = M.CODSISTEMAS WHERE M.CODEMPRESA = @EMPRESA " & condiciones & " ORDER BY S.NUMSISTEMAS, M.CODMODULO",
+            "DESDESISTEMA", desSistemaDesde, "HASTASISTEMA", desSistemaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Permisos de Usuarios: what each user (U) may do (MODULOUSUARIO) in each module of the systems
+    ''' (S) of condiciones, 1 where it may.
+    ''' </summary>
+    Public Function infPermisosUsuario(ByVal desSistema As String, ByVal desUsuario As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("PermisosUsuario", "SELECT RTRIM(U.DESUSUARIO) AS DESUSUARIO, S.NUMSISTEMAS, RTRIM(S.DESSISTEMAS) AS DESSISTEMAS, RTRIM(M.DESMODULO) AS DESMODULO, " &
+            "ISNULL(MU.[SELECT], 0) AS CONSULTAR, ISNULL(MU.[INSERT], 0) AS INSERTAR, ISNULL(MU.[UPDATE], 0) AS MODIFICAR, ISNULL(MU.[DELETE], 0) AS ELIMINAR, " &
+            "ISNULL(MU.[PRINT], 0) AS IMPRIMIR, ISNULL(MU.ANULAR, 0) AS ANULAR FROM MODULOUSUARIO MU INNER JOIN USUARIO U ON U.CODUSUARIO = MU.CODUSUARIO " &
+            "INNER JOIN MODULOS M ON M.CODMODULO = MU.CODMODULO INNER JOIN SISTEMAS S ON S.CODSISTEMAS = M.CODSISTEMAS " &
+            "WHERE MU.CODEMPRESA = @EMPRESA " & condiciones & " ORDER BY U.DESUSUARIO, S.NUMSISTEMAS, M.DESMODULO",
+            "SISTEMA", desSistema, "USUARIO", desUsuario)
+    End Function
+
+    ''' <summary>
+    ''' Planilla Mensual de Descuentos: each day's sales (V, dates of condicionesVenta) with their
+    ''' gross amount, the discounts given and the net.
+    ''' </summary>
+    Public Function infPlanillaMensualDescuento(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicionesVenta As String) As DataSet
+        Return LlenarInforme("PlanillaMensualDescuento", "SELECT DIA, CONVERT(VARCHAR(10), DIA, 103) AS FECHA, COUNT(*) AS VENTAS, SUM(TOTAL + DESCUENTO) AS BRUTO, " &
+            "SUM(DESCUENTO) AS DESCUENTO, SUM(TOTAL) AS NETO FROM (SELECT CAST(V.FECHAVENTA AS DATE) AS DIA, ISNULL(V.TOTALVENTA, 0) AS TOTAL, " &
+            "ISNULL(V.TOTALDESCUENTO, 0) AS DESCUENTO FROM VENTAS V WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condicionesVenta & ") X " &
+            "GROUP BY DIA ORDER BY DIA", "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Documentos anulados y pendientes "
+
+    ''' <summary>
+    ''' Facturas Pendientes con Condición: the sales (V) of the branches (S), voucher types (TC),
+    ''' numbers, dates and payment conditions (CP) of condiciones that still owe (FACTURACOBRAR), by
+    ''' branch and the screen's order (", NUMVENTA", ", APELLIDO" or ", DESCOMPROBANTE").
+    ''' </summary>
+    Public Function infFacturasPendientesCondicion(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return LlenarInforme("FacturasPendientesCondicion", "SELECT * FROM (SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(V.NUMVENTA) AS NUMVENTA, " &
+            "CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, ISNULL(RTRIM(TC.DESCOMPROBANTE), '') AS DESCOMPROBANTE, ISNULL(RTRIM(CP.DESCONDICION), '') AS CONDICION, " &
+            "ISNULL(RTRIM(CL.APELLIDO), '') AS APELLIDO, ISNULL(RTRIM(CL.NOMBRE), '') AS NOMBRE, ISNULL(V.TOTALVENTA, 0) AS TOTAL, " &
+            "(SELECT SUM(FC.SALDOCUOTA) FROM FACTURACOBRAR FC WHERE FC.CODVENTA = V.CODVENTA) AS SALDO " &
+            "FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE " &
+            "LEFT JOIN CONDICIONPAGO CP ON CP.CODCONDICION = V.CODCONDICION LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones & ") X WHERE SALDO > 0" & Ordenado("NUMSUCURSAL", If(orden, "")),
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+    ''' <summary>
+    ''' Notas de Crédito Anuladas: the returns (TRA) of the branches (SD), voucher types (T) and
+    ''' numbers of condiciones that were voided (ESTADO 1, as Inutilización leaves them).
+    ''' </summary>
+    Public Function infNotaCreditoAnulado(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("NotaCreditoAnulado", "SELECT SD.NUMSUCURSAL, RTRIM(SD.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(T.DESCOMPROBANTE), '') AS DESCOMPROBANTE, " &
+            "RTRIM(TRA.NUMDEVOLUCION) AS NUMDEVOLUCION, CONVERT(VARCHAR(10), TRA.FECHADEVOLUCION, 103) AS FECHADEVOLUCION, " &
+            "RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, '')) AS CLIENTE FROM DEVOLUCION TRA INNER JOIN SUCURSAL SD ON SD.CODSUCURSAL = TRA.CODSUCURSAL " &
+            "LEFT JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = TRA.CODCOMPROBANTE LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = TRA.CODCLIENTE " &
+            "WHERE TRA.CODEMPRESA = @EMPRESA AND TRA.ESTADO = 1 " & condiciones & " ORDER BY SD.NUMSUCURSAL, TRA.NUMDEVOLUCION",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
