@@ -4,7 +4,7 @@ Imports Xunit
 ''' <summary>
 ''' The purchase as Ingreso de Producto Terminado is the first screen to save it
 ''' (SentCompra.Compra.insertar): the goods come into the branch's stock and a credit leaves its
-''' instalments to pay.
+''' instalments to pay; its lines are read back as the screen loads them.
 ''' </summary>
 <Collection("i22")>
 Public Class CompraI22Tests
@@ -24,7 +24,8 @@ Public Class CompraI22Tests
     <Fact>
     Public Sub UnaCompraACreditoSumaAlStockDeLaSucursalYDejaSusCuotas()
         ' The branch already holds 3 of the first product, none of the second.
-        Sql("INSERT INTO PRODUCTOS (CODPRODUCTO, CODIGOBARRA, DESPRODUCTO) VALUES (22101, 'PT1', 'TERMINADO 1'), (22102, 'PT2', 'TERMINADO 2') " &
+        Sql("INSERT INTO IVA (CODIVA, COHEFICIENTE) VALUES (22101, 11) " &
+            "INSERT INTO PRODUCTOS (CODPRODUCTO, CODIGOBARRA, DESPRODUCTO, CODIVA) VALUES (22101, 'PT1', 'TERMINADO 1', 22101), (22102, 'PT2', 'TERMINADO 2', 22101) " &
             "INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, CANTIDAD) VALUES (22101, 1, 3)")
         Dim lineas As New DataTable
         For Each columna As String In {"CodProducto", "cantidad", "costo", "costobruto", "UltimoCosto", "poriva", "costopromedio", "costoppmaestro", "sugemayo", "sugedeta"}
@@ -48,6 +49,16 @@ Public Class CompraI22Tests
         Assert.Equal(4D, CDec(Sql("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 22102 AND CODSUCURSAL = 1")))
         Assert.Equal(2, CInt(Sql("SELECT COUNT(*) FROM COMPRASDETALLE WHERE CODCOMPRA = " & codigo)))
         Assert.Equal(4500D, CDec(Sql("SELECT SUM(SALDOCUOTA) FROM FACTURAPAGAR WHERE CODCOMPRA = " & codigo)))
+        ' Read back as its screen loads it (a failing query shows its message box, closed here): both lines.
+        Dim leidas As Integer
+        Sesion.Cerrar(Sub()
+                          Using lector = New SentCompra.Compra().drDetalle(codigo)
+                              While lector IsNot Nothing AndAlso lector.Read()
+                                  leidas += 1
+                              End While
+                          End Using
+                      End Sub)
+        Assert.Equal(2, leidas)
     End Sub
 
 End Class
