@@ -61,13 +61,9 @@ Partial Public Class Debitos
         Next
     End Sub
 
-    ''' <summary>The header, totals, lines and instalments of the note on screen, as AsignarDataBindsBuscar fills them.</summary>
+    ''' <summary>The header, totals, lines and instalments of the note on screen, as AsignarDataBindsBuscar fills them (Pantallas.VaciarNota).</summary>
     Private Sub limpiar()
-        LimpiarDatabinds()
-        LimpiarDatabindsMoneda()
-        Vaciar(TextBox1, TextBox2, TextBox3, TextBox4, TextBox6, TextBox7, TextBox18, TextBox20, TextBox21, TextBox23, TextBox24, TextBox29,
-               txtNumSucursal, Label19, Label20, Label21, Label29, Label36, Label39, Label41, Label43, Label47, lblDescripSuc, lblPedido,
-               TxtMoneda1, TxtMoneda2, TxtMoneda7, TxtMoneda8, TxtMoneda9, TxtMoneda10, TxtMoneda11, TxtMoneda12, TxtMoneda27)
+        VaciarNota(Me, False)
         If detVentas IsNot Nothing Then detVentas.Rows.Clear()
         If detCobranza IsNot Nothing Then detCobranza.Rows.Clear()
         dgDetalle.DataSource = Nothing
@@ -78,8 +74,7 @@ Partial Public Class Debitos
 
     ''' <summary>The line being entered: the product, its amounts, discount, commission and stock.</summary>
     Private Sub limpiarDetalle()
-        Vaciar(TextBox9, TextBox10, TxtMoneda3, TxtMoneda4, TxtMoneda5, TxtMoneda6, TxtMoneda18, TxtMoneda19, TxtMoneda20, TxtMoneda21,
-               TxtMoneda28, TxtMoneda29, TxtMoneda30, TxtMoneda31)
+        VaciarNota(Me, True)
         EstadoDetalle = 0
         Linea = 0
     End Sub

@@ -74,5 +74,37 @@ Partial Module Pantallas
         coeficiente.Text = tasa.Rows(0)("COHEFICIENTE").ToString
     End Sub
 
+    ''' <summary>
+    ''' The debit note screens (Debitos, DebitosMod, Debitos2, Debitos_FacturacionElectronica: one
+    ''' screen under four names, whose boxes share their names but the customer's and the voucher's)
+    ''' emptied by name: the note's header and totals, or the line being entered (linea); a name that
+    ''' a screen lacks is passed over. The header loses its bindings first, as AsignarDataBindsBuscar
+    ''' binds it again.
+    ''' </summary>
+    Public Sub VaciarNota(ByVal pantalla As Form, ByVal linea As Boolean)
+        Dim nombres() As String = If(linea,
+            {"TextBox9", "TextBox10", "TxtMoneda3", "TxtMoneda4", "TxtMoneda5", "TxtMoneda6", "TxtMoneda18", "TxtMoneda19", "TxtMoneda20", "TxtMoneda21",
+             "TxtMoneda28", "TxtMoneda29", "TxtMoneda30", "TxtMoneda31"},
+            {"TextBox1", "TextBox2", "TextBox3", "TextBox4", "TextBox6", "TextBox7", "TextBox18", "TextBox20", "TextBox21", "TextBox23", "TextBox24", "TextBox29",
+             "TextBox45", "txtCliente", "txtTipoComprobante", "txtTimbrado", "txtRuc", "txtNumSucursal", "TxtWhatsapp", "txtbcocliente", "Label19", "Label20",
+             "Label21", "Label29", "Label36", "Label39", "Label41", "Label43", "Label47", "lblDescripSuc", "lblPedido", "TxtMoneda1", "TxtMoneda2", "TxtMoneda7",
+             "TxtMoneda8", "TxtMoneda9", "TxtMoneda10", "TxtMoneda11", "TxtMoneda12", "TxtMoneda27"})
+        If Not linea Then
+            SinEnlaces(pantalla, False)
+            SinEnlaces(pantalla, True)
+        End If
+        For Each nombre As String In nombres
+            Vaciar(pantalla.Controls.Find(nombre, True))
+        Next
+    End Sub
+
+    ''' <summary>The captions that the designer leaves as their own names (the labels that show a record's descriptions) start empty.</summary>
+    Public Sub SinRotulos(ByVal contenedor As Control)
+        For Each c As Control In contenedor.Controls
+            If TypeOf c Is Label AndAlso c.Text = c.Name Then c.Text = ""
+            SinRotulos(c)
+        Next
+    End Sub
+
 End Module
 End Namespace
