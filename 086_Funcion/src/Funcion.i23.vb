@@ -64,4 +64,13 @@ Partial Public Class Funcion
                      "WHERE P.ESTADO = 0 AND P.CODEMPRESA = @EMPRESA ORDER BY NOMBRE", "@EMPRESA", codigo_empresa)
     End Function
 
+    ''' <summary>
+    ''' A formula's total yield: the sum of RENDIMIENTO over its products in the table given (the
+    ''' formula's products' table), for the rows whose column (the formula's code) has that value.
+    ''' </summary>
+    Public Function rendimiento_total(ByVal nombre_tabla As String, ByVal campo_buscado As String, ByVal valor As Object) As Decimal
+        Dim filas As DataTable = Tabla_Parametros("SELECT ISNULL(SUM(RENDIMIENTO), 0) FROM " & nombre_tabla & " WHERE " & campo_buscado & " = @VALOR", "@VALOR", Val(valor))
+        Return If(filas.Rows.Count = 0, 0D, CDec(filas.Rows(0)(0)))
+    End Function
+
 End Class
