@@ -140,4 +140,134 @@ Partial Public Class Transferencias
         Return True
     End Function
 
+    ' Modificación de Transferencias (the phone distributor's transfer screen): the transfer with its
+    ' lines, the stock and data of a product, and the serialised units that went with the transfer (TPY
+    ' cards, SIM cards and equipment by ESN, each marked with its CODTRANSFERENCIA).
+
+    Public Function DsRecorrerDescripcion(ByVal codigo As Int64, ByVal codigo_empresa As Int64) As DataTable
+        Return DsRecorrerDescripcion(codigo)
+    End Function
+
+    ''' <summary>The transfer's lines: the product's code, description and line of products, the quantity and costs.</summary>
+    Public Function drDetalle(ByVal codTransferencia As Long) As SqlDataReader
+        Return Lector("SELECT RTRIM(P.CODIGOBARRA) AS CODIGO, D.CODPRODUCTO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, ISNULL(P.CODLINEA, 0) AS CODLINEA, D.CANTIDADTRANFERENCIA AS CANTIDAD, " &
+                      "ISNULL(D.COSTOULTIMO, 0) AS COSTOULTIMO, ISNULL(D.COSTOPROMEDIO, 0) AS COSTOPROMEDIO, P.CODMONEDA FROM TRANSFERENCIASDETALLE D " &
+                      "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE D.CODTRANSFERENCIA = @TRANSFERENCIA ORDER BY D.LINEANUMERO", "@TRANSFERENCIA", codTransferencia)
+    End Function
+
+    ''' <summary>The product's description, currency, line of products and costs.</summary>
+    Public Function Productos_Datos(ByVal codProducto As Long, ByVal codEmpresa As Long, ByVal codSucursal As Object) As DataTable
+        Return Leer("SELECT RTRIM(DESPRODUCTO) AS DESPRODUCTO, CODMONEDA, ISNULL(CODLINEA, 0) AS CODLINEA, ISNULL(ULTIMOCOSTO, 0) AS ULTIMOCOSTO, ISNULL(COSTOPP, 0) AS COSTOPP " &
+                    "FROM PRODUCTOS WHERE CODPRODUCTO = @PRODUCTO AND CODEMPRESA = @EMPRESA", "@PRODUCTO", codProducto, "@EMPRESA", codEmpresa)
+    End Function
+
+    ''' <summary>The product's stock in the branch (cantidad).</summary>
+    Public Function Producto_Sucursal(ByVal codProducto As Long, ByVal codSucursal As Object) As SqlDataReader
+        Return Lector("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = @PRODUCTO AND CODSUCURSAL = @SUCURSAL", "@PRODUCTO", codProducto, "@SUCURSAL", Val(codSucursal & ""))
+    End Function
+
+    ''' <summary>The count (CANTIDAD) of a product's TPY cards in stock in the branch between the two numbers.</summary>
+    Public Function CargarTarjetasValidadas(ByVal codProducto As Long, ByVal desde As String, ByVal hasta As String, ByVal codSucursal As Long) As SqlDataReader
+        Return CargarTarjetas(codProducto, desde, hasta, codSucursal, 1)
+    End Function
+
+    ''' <summary>The TPY cards that went with the transfer, a row a card (CODIGO, CODPRODUCTO, NUMTPY, CANTIDAD 1).</summary>
+    Public Function CargarSubdetalle(ByVal codTransferencia As Object) As DataTable
+        Return Leer("SELECT CODTPY AS CODIGO, CODPRODUCTO, RTRIM(NUMPTY) AS NUMTPY, 1 AS CANTIDAD FROM TPYSTOCK WHERE CODTRANSFERENCIA = @TRANSFERENCIA ORDER BY NUMPTY",
+                    "@TRANSFERENCIA", Val(codTransferencia & ""))
+    End Function
+
+    ''' <summary>
+    ''' The ranges of TPY cards of the transfer, a range a product (Rangos): its number, the product,
+    ''' the first and last number, how many of them are still in stock (CANTIDAD, ESTADO 0) and
+    ''' how many went (CANTIDADTOTAL).
+    ''' </summary>
+    Public Function CargarRangosGenerados(ByVal codTransferencia As Long, ByVal opcion As Integer) As DataTable
+        Dim rangos As DataTable = Leer("SELECT RTRIM(T.NUMTRANSFERENCIA) AS NUMTRANSFERENCIA, RTRIM(P.CODIGOBARRA) AS CodigoBarra, S.CODPRODUCTO AS CodProducto, " &
+                                       "MIN(RTRIM(S.NUMPTY)) AS Rango1, MAX(RTRIM(S.NUMPTY)) AS Rango2, SUM(CASE WHEN ISNULL(S.ESTADO, 0) = 0 THEN 1 ELSE 0 END) AS Cantidad, " &
+                                       "COUNT(*) AS CantidadTotal FROM TPYSTOCK S INNER JOIN TRANFERENCIA T ON T.CODTRANSFERENCIA = S.CODTRANSFERENCIA " &
+                                       "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = S.CODPRODUCTO WHERE S.CODTRANSFERENCIA = @TRANSFERENCIA " &
+                                       "GROUP BY T.NUMTRANSFERENCIA, P.CODIGOBARRA, S.CODPRODUCTO", "@TRANSFERENCIA", codTransferencia)
+        rangos.TableName = "Rangos"
+        Return rangos
+    End Function
+
+    ''' <summary>The transfer's TPY cards of the product between the two numbers (RangosTpy).</summary>
+    Public Function CargarRangos(ByVal codTransferencia As Long, ByVal codProducto As Long, ByVal rango1 As Object, ByVal rango2 As Object) As DataTable
+        Dim tarjetas As DataTable = Leer("SELECT RTRIM(NUMPTY) AS NumTpy FROM TPYSTOCK WHERE CODTRANSFERENCIA = @TRANSFERENCIA AND CODPRODUCTO = @PRODUCTO " &
+                                         "AND RTRIM(NUMPTY) BETWEEN @DESDE AND @HASTA ORDER BY NUMPTY", "@TRANSFERENCIA", codTransferencia, "@PRODUCTO", codProducto,
+                                         "@DESDE", (rango1 & "").Trim, "@HASTA", (rango2 & "").Trim)
+        tarjetas.TableName = "RangosTpy"
+        Return tarjetas
+    End Function
+
+    ''' <summary>The equipment that went with the transfer (detEsn).</summary>
+    Public Function CargarDsn(ByVal codTransferencia As Object) As DataTable
+        Return Unidades("detEsn", "S.CODEQUIPO AS CodDsn, S.CODPRODUCTO AS CodProducto, RTRIM(P.DESPRODUCTO) AS Descripcion, RTRIM(S.ESN) AS ESN, 1 AS Cantidad FROM EQUIPOSSTOCK S",
+                        codTransferencia)
+    End Function
+
+    ''' <summary>The SIM cards that went with the transfer (SimCard).</summary>
+    Public Function CargarSimCard(ByVal codTransferencia As Object) As DataTable
+        Return Unidades("SimCard", "S.CODSIMCARD AS CodSimcard, S.CODPRODUCTO AS CodProducto, RTRIM(P.DESPRODUCTO) AS Descripcion, RTRIM(S.NUMSINCARD) AS NUMSIMCARD, 1 AS Cantidad, " &
+                        "'' AS NumTelefono FROM SIMCCARDSTOCK S", codTransferencia)
+    End Function
+
+    ''' <summary>How many of the transfer's TPY cards (tipo 0) or equipment (tipo 1) are still in stock, unsold.</summary>
+    Public Function CargarSubdetalleOtro(ByVal codTransferencia As Long, ByVal tipo As Integer) As Decimal
+        Return CDec(Leer("SELECT COUNT(*) FROM " & If(tipo = 0, "TPYSTOCK", "EQUIPOSSTOCK") & " WHERE CODTRANSFERENCIA = @TRANSFERENCIA AND ISNULL(ESTADO, 0) = 0",
+                         "@TRANSFERENCIA", codTransferencia).Rows(0)(0))
+    End Function
+
+    ''' <summary>
+    ''' The product's TPY cards (tipo 0) or equipment (tipo 1) of the transfer: how many went (the
+    ''' first row's CANTIDAD) and how many are still in stock (the second's); the line may go only
+    ''' when both are equal.
+    ''' </summary>
+    Public Function VerificarDisponibilidadParaEliminar(ByVal codProducto As Long, ByVal codTransferencia As Long, ByVal tipo As Integer) As DataTable
+        Dim tabla As String = If(tipo = 0, "TPYSTOCK", "EQUIPOSSTOCK")
+        Return Leer("SELECT COUNT(*) AS CANTIDAD FROM " & tabla & " WHERE CODTRANSFERENCIA = @TRANSFERENCIA AND CODPRODUCTO = @PRODUCTO UNION ALL " &
+                    "SELECT COUNT(*) FROM " & tabla & " WHERE CODTRANSFERENCIA = @TRANSFERENCIA AND CODPRODUCTO = @PRODUCTO AND ISNULL(ESTADO, 0) = 0",
+                    "@TRANSFERENCIA", codTransferencia, "@PRODUCTO", codProducto)
+    End Function
+
+    ''' <summary>
+    ''' The transfer changed (Modificar: header and lines), its serialised units with it: those that
+    ''' it held and the screen's tables no longer name go back to the origin branch, and those of the
+    ''' screen's tables (cards, equipment, SIM cards, by their codes) go to the destination under the transfer.
+    ''' </summary>
+    Public Function ModificarOtro(ByVal cod_transferencia As Int64, ByVal codigo_moneda As Int64, ByVal codigo_usuario As Int64, ByVal codigo_empresa As Int64,
+                                  ByVal sucursalorigen As Integer, ByVal sucursaldestino As Integer, ByVal codigo_comprobante As Integer, ByVal numero_transferencia As String,
+                                  ByVal fecha_transferencia As String, ByVal cotizacion1 As String, ByVal cotizacion2 As String, ByVal totalcosto As String,
+                                  ByVal detalles As DataTable, ByVal tarjetas As DataTable, ByVal equipos As DataTable, ByVal simcards As DataTable,
+                                  ByVal tarjetasModificacion As DataTable, ByVal equiposModificacion As DataTable, ByVal tpy As DataTable, ByVal cargaExpres As Object,
+                                  ByVal codLineaTarjeta As Object, ByVal codLineaSimCard As Object, ByVal codLineaDsn As Object, ByVal observacion As String) As Boolean
+        If Not Modificar(cod_transferencia, codigo_moneda, codigo_usuario, codigo_empresa, sucursalorigen, sucursaldestino, codigo_comprobante, numero_transferencia,
+                         fecha_transferencia, cotizacion1, cotizacion2, totalcosto, detalles, observacion) Then Return False
+        For Each serie In {Tuple.Create(tpy, "TPYSTOCK", "CODTPY", "CodTpy"), Tuple.Create(equipos, "EQUIPOSSTOCK", "CODEQUIPO", "CodDsn"),
+                           Tuple.Create(simcards, "SIMCCARDSTOCK", "CODSIMCARD", "CodSimcard")}
+            Leer("UPDATE " & serie.Item2 & " SET CODSUCURSAL = @ORIGEN, CODTRANSFERENCIA = NULL WHERE CODTRANSFERENCIA = @TRANSFERENCIA AND ISNULL(ESTADO, 0) = 0",
+                 "@ORIGEN", sucursalorigen, "@TRANSFERENCIA", cod_transferencia)
+            If serie.Item1 Is Nothing OrElse Not serie.Item1.Columns.Contains(serie.Item4) Then Continue For
+            For Each unidad As DataRow In serie.Item1.Rows
+                If unidad.RowState = DataRowState.Deleted Then Continue For
+                Leer("UPDATE " & serie.Item2 & " SET CODSUCURSAL = @DESTINO, CODTRANSFERENCIA = @TRANSFERENCIA WHERE " & serie.Item3 & " = @UNIDAD",
+                     "@DESTINO", sucursaldestino, "@TRANSFERENCIA", cod_transferencia, "@UNIDAD", Val(unidad(serie.Item4) & ""))
+            Next
+        Next
+        Return True
+    End Function
+
+    ''' <summary>The units of the transfer, numbered (Lin) as the screen numbers its lines.</summary>
+    Private Function Unidades(ByVal nombre As String, ByVal columnas As String, ByVal codTransferencia As Object) As DataTable
+        Dim tabla As DataTable = Leer("SELECT " & columnas & " INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = S.CODPRODUCTO WHERE S.CODTRANSFERENCIA = @TRANSFERENCIA",
+                                      "@TRANSFERENCIA", Val(codTransferencia & ""))
+        tabla.TableName = nombre
+        tabla.Columns.Add("Lin", GetType(Long)).SetOrdinal(0)
+        For i As Integer = 0 To tabla.Rows.Count - 1
+            tabla.Rows(i)("Lin") = i + 1
+        Next
+        Return tabla
+    End Function
+
 End Class

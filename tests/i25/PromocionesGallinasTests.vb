@@ -64,4 +64,18 @@ Public Class PromocionesGallinasTests
         Assert.Equal(1, CInt(Ejecutar("SELECT COUNT(*) FROM PRODUCCIONGALLINA WHERE CODPRODUCCION = 25 AND FECHAFIN = '20261215'")))
         Assert.Equal(1, CInt(Ejecutar("SELECT COUNT(*) FROM PRODUCCIONPOLLO WHERE CODPRODUCCION = 25 AND FECHAFIN IS NULL")))
     End Sub
+
+    <Fact>
+    Public Sub TarjetasDeUnaTransferencia_SeCuentanLasQueSiguenEnStock()
+        Ejecutar("INSERT INTO TRANFERENCIA (CODTRANSFERENCIA, CODEMPRESA, NUMTRANSFERENCIA) VALUES (25, 1, 'T25') " &
+                 "INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO) VALUES (25002, 1, '25002', 'TARJETA I25') " &
+                 "INSERT INTO TPYSTOCK (CODTPY, NUMPTY, CODPRODUCTO, CODSUCURSAL, ESTADO, CODTRANSFERENCIA) VALUES (2501, '0001', 25002, 2, 0, 25), (2502, '0002', 25002, 2, 1, 25), (2503, '0003', 25002, 2, 0, 25)")
+        Dim transferencias As New SentTransferencias.Transferencias
+        ' Three cards went, one of them sold since: the line may not go (the screen compares the two rows).
+        Dim disponibles = transferencias.VerificarDisponibilidadParaEliminar(25002, 25, 0)
+        Assert.Equal({3D, 2D}, disponibles.Rows.Cast(Of DataRow).Select(Function(f) CDec(f("CANTIDAD"))).ToArray)
+        Assert.Equal(2D, transferencias.CargarSubdetalleOtro(25, 0))
+        Dim rango As DataRow = transferencias.CargarRangosGenerados(25, 0).Rows(0)
+        Assert.Equal("T25|0001|0003|2|3", String.Join("|", rango("NUMTRANSFERENCIA"), rango("Rango1"), rango("Rango2"), rango("Cantidad"), rango("CantidadTotal")))
+    End Sub
 End Class

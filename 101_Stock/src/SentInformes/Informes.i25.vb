@@ -294,6 +294,11 @@ Partial Public Class Informes
         Return ImpTransferencia("", empCodigo, empDescripcion, 0, "", codTransferencia)
     End Function
 
+    ''' <summary>The remission note of a transfer (Modificación de Transferencias), as ImpTransferencia lays it out; the kinds of units only describe it.</summary>
+    Public Function ImpNotaRemisión(ByVal codTransferencia As Long, ByVal tarjetas As Object, ByVal esn As Object, ByVal simcard As Object, ByVal cargaExpres As Object) As DataSet
+        Return ImpTransferencia("", empCodigo, empDescripcion, 0, "", codTransferencia)
+    End Function
+
     Public Function ImpTransferenciaInterna(ByVal codTransferencia As Long, ByVal cotizacion As Object, ByVal decimales As Integer) As DataSet
         Return ImpTransferencia("", empCodigo, empDescripcion, 0, "", codTransferencia)
     End Function

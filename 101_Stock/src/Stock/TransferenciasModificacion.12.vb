@@ -380,7 +380,7 @@ Partial Public Class TransferenciasModificacion
 
                 detDsn.Rows(i).Delete()
 
-                EstadoDetalle6 = CInt(Estado.Nada)
+                EstadoDetalle6 = 0
                 ' The selection is reset because the old line number may now point at a different
                 ' handset.
                 Linea_6 = 0
@@ -403,7 +403,7 @@ Partial Public Class TransferenciasModificacion
 
             Else
                 ' Declining the deletion leaves the row and marks the detail as being modified.
-                EstadoDetalle6 = CInt(Estado.Modificar)
+                EstadoDetalle6 = 2
                 Exit Sub
             End If
         End If
