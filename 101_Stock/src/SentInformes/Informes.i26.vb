@@ -741,5 +741,57 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Recepciones, clientes y vendedores "
+
+    ''' <summary>
+    ''' Control de Carga de Recepciones: the receptions (CR) of the branches (S), suppliers (P),
+    ''' voucher types (T), numbers and dates of condiciones, one row a line with its product and
+    ''' quantity.
+    ''' </summary>
+    Public Function infControlCargaRecepcion(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                             ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return LlenarInforme("ControlCargaRecepcion", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(T.DESCOMPROBANTE), '') AS DESCOMPROBANTE, " &
+            "RTRIM(CR.NUMRECEPCION) AS NUMRECEPCION, CONVERT(VARCHAR(10), CR.FECHARECEPCION, 103) AS FECHA, RTRIM(P.NUMPROVEEDOR) AS NUMPROVEEDOR, " &
+            "RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, '')) AS PROVEEDOR, ISNULL(RTRIM(C.NUMCOMPRA), '') AS NUMCOMPROBANTE, " &
+            "RTRIM(PR.CODIGOBARRA) AS CODIGO, RTRIM(PR.DESPRODUCTO) AS DESCRIPCION, D.CANTIDAD " &
+            "FROM COMPRASRECEPCION CR INNER JOIN COMPRASRECEPCIONDETALLE D ON D.CODRECEPCION = CR.CODRECEPCION INNER JOIN PRODUCTOS PR ON PR.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = CR.CODSUCURSAL LEFT JOIN PROVEEDOR P ON P.CODPROVEEDOR = CR.CODPROVEEDOR " &
+            "LEFT JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = CR.CODCOMPROBANTE LEFT JOIN COMPRAS C ON C.CODCOMPRA = D.CODCOMPRA " &
+            "WHERE CR.CODEMPRESA = @EMPRESA " & condiciones & Ordenado("S.NUMSUCURSAL, CR.FECHARECEPCION, NUMRECEPCION", orden),
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Compras por Cliente: what each customer (CLI) bought in the sales (V) of the branches (S) and
+    ''' dates of condiciones, one row a sale.
+    ''' </summary>
+    Public Function infCompraCliente(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                     ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return LlenarInforme("CompraCliente", "SELECT RTRIM(CLI.NUMCLIENTE) AS NUMCLIENTE, RTRIM(ISNULL(CLI.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CLI.NOMBRE, '')) AS CLIENTE, " &
+            "S.NUMSUCURSAL, RTRIM(V.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, ISNULL(V.TOTALVENTA, 0) AS TOTAL " &
+            "FROM VENTAS V INNER JOIN CLIENTES CLI ON CLI.CODCLIENTE = V.CODCLIENTE INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones & Ordenado("CLI.NUMCLIENTE, V.FECHAVENTA", orden),
+            "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Acumulados por Vendedor: what each seller (VN) sold of the lines (L) and groups (R) in the
+    ''' sales (V) of the branches (S) and dates of condiciones, summed by seller, line and group.
+    ''' </summary>
+    Public Function infAcumuladosPorVendedor(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                             ByVal condiciones As String) As DataSet
+        Return LlenarInforme("AcumuladosPorVendedor", "SELECT RTRIM(VN.NUMVENDEDOR) AS NUMVENDEDOR, RTRIM(VN.DESVENDEDOR) AS DESVENDEDOR, ISNULL(RTRIM(L.DESLINEA), '') AS DESLINEA, " &
+            "ISNULL(RTRIM(R.DESRUBRO), '') AS DESRUBRO, SUM(D.CANTIDADVENTA) AS CANTIDAD, SUM(D.CANTIDADVENTA * D.PRECIOVENTABRUTO) AS IMPORTE " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN VENDEDOR VN ON VN.CODVENDEDOR = V.CODVENDEDOR INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones &
+            " GROUP BY VN.NUMVENDEDOR, VN.DESVENDEDOR, L.DESLINEA, R.DESRUBRO ORDER BY VN.NUMVENDEDOR, DESLINEA, DESRUBRO",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
