@@ -793,5 +793,40 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Producción "
+
+    ''' <summary>
+    ''' Control de Carga de Órdenes de Producción: the orders (OP) of the branches (S), suppliers (P),
+    ''' voucher types (T), numbers and dates of condiciones, one row a line with its product.
+    ''' </summary>
+    Public Function infControlCargaOrdenProduccion(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                   ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return ControlCargaProduccion("ControlCargaOrdenProduccion", "OP.NUMEROOP", "OP.FECHAOP", "ORDENPRODUCCION OP INNER JOIN ORDENPRODUCCIONDETALLE D ON D.CODORDENPRODUCCION = OP.CODORDENPRODUCCION ",
+                                      desSucursalDesde, desSucursalHasta, fechaDesde, fechaHasta, condiciones, orden)
+    End Function
+
+    ''' <summary>Control de Carga de Ingreso de Productos Terminados: the entries (OP) of condiciones, one row a line with its product.</summary>
+    Public Function infControlCargaIngProdTerminado(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                    ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return ControlCargaProduccion("ControlCargaIngProdTerminado", "OP.NUMCOMPROBANTE", "OP.FECHACOMPROBANTE",
+                                      "PRODUCCIONINGRESOPRODUCTO OP INNER JOIN PRODUCCIONINGRESOPRODUCTODET D ON D.CODINGRESOPROTER = OP.CODINGRESOPROTER ",
+                                      desSucursalDesde, desSucursalHasta, fechaDesde, fechaHasta, condiciones, orden)
+    End Function
+
+    ''' <summary>The lines (D, with CODPRODUCTO and CANTIDAD) of the documents OP of desde, with their branch, supplier and voucher type.</summary>
+    Private Function ControlCargaProduccion(ByVal tabla As String, ByVal numero As String, ByVal fecha As String, ByVal desde As String, ByVal desSucursalDesde As String,
+                                            ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String,
+                                            ByVal orden As String) As DataSet
+        Return LlenarInforme(tabla, "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(T.DESCOMPROBANTE), '') AS DESCOMPROBANTE, RTRIM(" & numero & ") AS NUMERO, " &
+            "CONVERT(VARCHAR(10), " & fecha & ", 103) AS FECHA, ISNULL(RTRIM(P.NUMPROVEEDOR), '') AS NUMPROVEEDOR, RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, '')) AS PROVEEDOR, " &
+            "RTRIM(PR.CODIGOBARRA) AS CODIGO, RTRIM(PR.DESPRODUCTO) AS DESCRIPCION, D.CANTIDAD FROM " & desde &
+            "INNER JOIN PRODUCTOS PR ON PR.CODPRODUCTO = D.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = OP.CODSUCURSAL LEFT JOIN PROVEEDOR P ON P.CODPROVEEDOR = OP.CODPROVEEDOR " &
+            "LEFT JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = OP.CODCOMPROBANTE WHERE OP.CODEMPRESA = @EMPRESA " & condiciones &
+            Ordenado("S.NUMSUCURSAL, " & fecha & ", NUMERO", orden),
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
