@@ -828,5 +828,26 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Existencia por referencia "
+
+    ''' <summary>
+    ''' Existencia por Referencia: the products (P) of the references of condiciones with their colour,
+    ''' size and stock in every branch, kept by condicionExistencia (positive, negative or zero stock,
+    ''' in all branches or in one); condiciones ends with the screen's ORDER BY (CODIGOORIGINAL,
+    ''' DESPRODUCTO, DESCOLOR, DESTALLE) when it has one.
+    ''' </summary>
+    Public Function infExistenciaPorReferencia(ByVal referenciaDesde As String, ByVal referenciaHasta As String, ByVal condiciones As String, ByVal condicionExistencia As String) As DataSet
+        Dim orden As Integer = condiciones.IndexOf(" ORDER BY ", StringComparison.OrdinalIgnoreCase)
+        Dim filtro As String = If(orden < 0, condiciones, condiciones.Substring(0, orden))
+        Return LlenarInforme("ExistenciaPorReferencia", "SELECT RTRIM(P.CODIGOORIGINAL) AS CODIGOORIGINAL, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, " &
+            "ISNULL(RTRIM(CO.DESCOLOR), '') AS DESCOLOR, ISNULL(RTRIM(TA.DESTALLE), '') AS DESTALLE, " &
+            "ISNULL((SELECT SUM(PS.CANTIDAD) FROM PRODUCTOSUCURSAL PS WHERE PS.CODPRODUCTO = P.CODPRODUCTO), 0) AS EXISTENCIA FROM PRODUCTOS P " &
+            "LEFT JOIN COLOR CO ON CO.NUMCOLOR = P.NUMCOLOR AND CO.CODEMPRESA = P.COL_CODEMPRESA LEFT JOIN TALLE TA ON TA.NUMTALLE = P.NUMTALLE AND TA.CODEMPRESA = P.TAL_CODEMPRESA " &
+            "WHERE P.CODEMPRESA = @EMPRESA " & filtro & condicionExistencia & If(orden < 0, " ORDER BY CODIGOORIGINAL", condiciones.Substring(orden)),
+            "DESDEREFERENCIA", referenciaDesde, "HASTAREFERENCIA", referenciaHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
