@@ -190,7 +190,7 @@ Partial Public Class VentasOrdenes
         Try
             'traer iva predeterminado
             Dim ds As New DataSet
-            Dim ds2 As New DataTable
+            Dim ds2 As DataSet
             Me.TextBox12.DataBindings.Clear()
             Me.TxtMoneda22.DataBindings.Clear()
             Me.TxtMoneda23.DataBindings.Clear()
@@ -198,7 +198,7 @@ Partial Public Class VentasOrdenes
             ' The IVA detail is fetched with the code that this binding has just put into
             ' TextBox12.
             Me.TextBox12.DataBindings.Add(New System.Windows.Forms.Binding("Text", ds, "Table.CODIVA"))
-            ds2 = sentIva.DsRecorrerDescripcion(Val(Me.TextBox12.Text))
+            ds2 = sentIva.DsRecorrerDescripcion2(Val(Me.TextBox12.Text), EmpCodigo)
             Me.TxtMoneda22.DataBindings.Add(New System.Windows.Forms.Binding("Text", ds2, "Table.PORCENTAJEIVA"))
             Me.TxtMoneda23.DataBindings.Add(New System.Windows.Forms.Binding("Text", ds2, "Table.COHEFICIENTE"))
             Me.TxtMoneda22.DataBindings.Clear()
