@@ -225,40 +225,46 @@ Partial Public Class Informes
 
     ''' <summary>The pasta production order (codOrden) as its printout reads it.</summary>
     Public Function ImpOrdenProduccionPasta(ByVal codOrden As Long, ByVal decimales As Integer) As DataSet
-        Return ImpOrdenProduccion("ORDENPRODUCCIONPASTA", "ORDENPRODUCCIONPASTADETALLE", "ORDENPRODUCCIONPASTAMATERIAPRIMA", codOrden, decimales)
+        Return ImpOrdenProduccion("ORDENPRODUCCIONPASTA", "ORDENPRODUCCIONPASTADETALLE", "ORDENPRODUCCIONPASTAMATERIAPRIMA", "CODORDENPRODUCCION", "CODPRODUCTOMATERIAPRIMA", codOrden, decimales)
     End Function
 
     ''' <summary>The pre-mix production order (codOrden) as its printout reads it, as the pasta order's (ImpOrdenProduccionPasta).</summary>
     Public Function ImpOrdenProduccionPreMezcla(ByVal codOrden As Long, ByVal decimales As Integer) As DataSet
-        Return ImpOrdenProduccion("ORDENPRODUCCIONPREMEZCLA", "ORDENPRODUCCIONPREMEZCLADETALLE", "ORDENPRODUCCIONPREMEZCLAMATERIAPRIMA", codOrden, decimales)
+        Return ImpOrdenProduccion("ORDENPRODUCCIONPREMEZCLA", "ORDENPRODUCCIONPREMEZCLADETALLE", "ORDENPRODUCCIONPREMEZCLAMATERIAPRIMA", "CODORDENPRODUCCION", "CODPRODUCTOMATERIAPRIMA", codOrden, decimales)
     End Function
 
     ''' <summary>The factory production order (codOrden) as its printout reads it, as the pasta order's (ImpOrdenProduccionPasta).</summary>
     Public Function ImpOrdenProduccionFabrica(ByVal codOrden As Long, ByVal decimales As Integer) As DataSet
-        Return ImpOrdenProduccion("ORDENPRODUCCIONFABRICA", "ORDENPRODUCCIONDETALLEFABRICA", "ORDENPRODUCCIONMATERIAPRIMAFABRICA", codOrden, decimales)
+        Return ImpOrdenProduccion("ORDENPRODUCCIONFABRICA", "ORDENPRODUCCIONDETALLEFABRICA", "ORDENPRODUCCIONMATERIAPRIMAFABRICA", "CODORDENPRODUCCION", "CODPRODUCTOMATERIAPRIMA", codOrden, decimales)
+    End Function
+
+    ''' <summary>The cooked goods' production order (codOrden) as its printout reads it, as the pasta order's (ImpOrdenProduccionPasta).</summary>
+    Public Function ImpOrdenProduccionCocinados(ByVal codOrden As Long, ByVal decimales As Integer) As DataSet
+        Return ImpOrdenProduccion("ORDENPRODCOCINADO", "ORDENPRODCOCINADODET", "ORDENPRODCOCINADOMP", "CODORDENPROD", "CODPRODUCTOMP", codOrden, decimales)
     End Function
 
     ''' <summary>
     ''' A production order of the table given (its lines in the table detalle, its raw materials in
-    ''' the table materiaPrima): table OrdenProduccion, the order's header with each product to make
+    ''' the table materiaPrima, both joined on the order's key column clave, the raw material's product
+    ''' in column productoMP): table OrdenProduccion, the order's header with each product to make
     ''' (quantity, cost and total to the decimals given), and table MateriaPrima, the raw materials it
     ''' takes from each branch.
     ''' </summary>
-    Private Function ImpOrdenProduccion(ByVal tabla As String, ByVal detalle As String, ByVal materiaPrima As String, ByVal codOrden As Long, ByVal decimales As Integer) As DataSet
-        Dim orden As DataSet = LlenarInforme("OrdenProduccion", "SELECT OP.CODORDENPRODUCCION, OP.NUMEROOP, CONVERT(VARCHAR(10), OP.FECHAOP, 103) AS FECHA, " &
+    Private Function ImpOrdenProduccion(ByVal tabla As String, ByVal detalle As String, ByVal materiaPrima As String, ByVal clave As String, ByVal productoMP As String, ByVal codOrden As Long, ByVal decimales As Integer) As DataSet
+        Dim orden As DataSet = LlenarInforme("OrdenProduccion", "SELECT OP." & clave & " AS CODORDENPRODUCCION, OP.NUMEROOP, CONVERT(VARCHAR(10), OP.FECHAOP, 103) AS FECHA, " &
             "RTRIM(S.DESSUCURSAL) AS SUCURSAL, RTRIM(T.DESCOMPROBANTE) AS COMPROBANTE, RTRIM(PR.APELLIDO) + ' ' + RTRIM(PR.NOMBRE) AS PROVEEDOR, " &
             "RTRIM(ISNULL(OP.OBSERVACION, '')) AS OBSERVACION, RTRIM(M.DESMONEDA) AS MONEDA, RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS PRODUCTO, " &
             "OD.CANTIDAD, ROUND(OD.COSTO, @DECIMALES) AS COSTO, ROUND(OD.CANTIDAD * OD.COSTO, @DECIMALES) AS TOTAL " &
-            "FROM " & tabla & " OP INNER JOIN " & detalle & " OD ON OD.CODORDENPRODUCCION = OP.CODORDENPRODUCCION " &
+            "FROM " & tabla & " OP INNER JOIN " & detalle & " OD ON OD." & clave & " = OP." & clave & " " &
             "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = OD.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = OP.CODSUCURSAL " &
             "INNER JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = OP.CODCOMPROBANTE INNER JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = OP.CODPROVEEDOR " &
-            "INNER JOIN MONEDA M ON M.CODMONEDA = OP.CODMONEDA WHERE OP.CODEMPRESA = @EMPRESA AND OP.CODORDENPRODUCCION = @ORDEN ORDER BY OD.CODLINEA",
+            "INNER JOIN MONEDA M ON M.CODMONEDA = OP.CODMONEDA WHERE OP.CODEMPRESA = @EMPRESA AND OP." & clave & " = @ORDEN ORDER BY OD.CODLINEA",
             "@ORDEN", codOrden, "@DECIMALES", decimales)
         orden.Merge(LlenarInforme("MateriaPrima", "SELECT RTRIM(S.DESSUCURSAL) AS SUCURSAL, RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS PRODUCTO, " &
             "MT.CANTIDAD, ROUND(MT.COSTO, @DECIMALES) AS COSTO, ROUND(MT.CANTIDAD * MT.COSTO, @DECIMALES) AS TOTAL " &
-            "FROM " & materiaPrima & " MT INNER JOIN " & tabla & " OP ON OP.CODORDENPRODUCCION = MT.CODORDENPRODUCCION " &
-            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = MT.CODSUCURSAL INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = MT.CODPRODUCTOMATERIAPRIMA " &
-            "WHERE OP.CODEMPRESA = @EMPRESA AND MT.CODORDENPRODUCCION = @ORDEN", "@ORDEN", codOrden, "@DECIMALES", decimales))
+            "FROM " & materiaPrima & " MT INNER JOIN " & tabla & " OP ON OP." & clave & " = MT." & clave & " " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = MT.CODSUCURSAL INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = MT." & productoMP & " " &
+            "WHERE OP.CODEMPRESA = @EMPRESA AND MT." & clave & " = @ORDEN", "@ORDEN", codOrden, "@DECIMALES", decimales))
         Return orden
     End Function
 

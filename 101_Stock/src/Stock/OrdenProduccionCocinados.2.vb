@@ -260,7 +260,7 @@ Partial Public Class OrdenProduccionCocinados
 
     Private Sub OrdenProduccionCocinados_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.F9 Then
-            Buscar_TablaSF9("PRODUCTOS P INNER JOIN PRODUCCIONRECETA PF ON PF.CODPRODUCTO = P.CODPRODUCTO", "P.DESPRODUCTO", "P.CODPRODUCTO", "P.CODIGOBARRA", "Buscar Receta", "PF.ESTADO = 1 AND P.CODEMPRESA =", "", "", "RTRIM(PF.NUMRECETA)", "Receta Nº", "CONVERT(VARCHAR, PF.FECHARECETA, 103)", "Fecha", "", "", "", "", "", 0)
+            Buscar_TablaF9("PRODUCTOS P INNER JOIN PRODUCCIONRECETA PF ON PF.CODPRODUCTO = P.CODPRODUCTO", "P.DESPRODUCTO", "P.CODPRODUCTO", "P.CODIGOBARRA", "Buscar Receta", "PF.ESTADO = 1 AND P.CODEMPRESA =", "", "", "RTRIM(PF.NUMRECETA)", "Receta Nº", "CONVERT(VARCHAR, PF.FECHARECETA, 103)", "Fecha", "", "", "", "", "", 0)
         End If
     End Sub
 

@@ -19,6 +19,10 @@ Partial Class OrdenProduccionCocinados
     Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
     Friend WithEvents TxtMoneda2 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cmdNuevo As System.Windows.Forms.Button
+    Friend WithEvents dgProductos As System.Windows.Forms.DataGrid
 
     Private components As System.ComponentModel.IContainer
 
@@ -62,6 +66,10 @@ Partial Class OrdenProduccionCocinados
         Me.TextBox4 = New System.Windows.Forms.TextBox()
         Me.TextBox7 = New System.Windows.Forms.TextBox()
         Me.TxtMoneda2 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.cmdNuevo = New System.Windows.Forms.Button()
+        Me.dgProductos = New System.Windows.Forms.DataGrid()
         Me.SuspendLayout()
         '
         'TextBox2
@@ -341,9 +349,42 @@ Partial Class OrdenProduccionCocinados
         Me.dgMateriaPrima.Size = New System.Drawing.Size(770, 160)
         Me.dgMateriaPrima.TabIndex = 37
         '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(12, 124)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(120, 22)
+        Me.Label2.TabIndex = 38
+        '
+        'Label4
+        '
+        Me.Label4.Location = New System.Drawing.Point(142, 124)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(120, 22)
+        Me.Label4.TabIndex = 39
+        '
+        'cmdNuevo
+        '
+        Me.cmdNuevo.Location = New System.Drawing.Point(272, 124)
+        Me.cmdNuevo.Name = "cmdNuevo"
+        Me.cmdNuevo.Size = New System.Drawing.Size(120, 22)
+        Me.cmdNuevo.TabIndex = 40
+        Me.cmdNuevo.Text = "cmdNuevo"
+        '
+        'dgProductos
+        '
+        Me.dgProductos.Location = New System.Drawing.Point(12, 152)
+        Me.dgProductos.Name = "dgProductos"
+        Me.dgProductos.Size = New System.Drawing.Size(770, 58)
+        Me.dgProductos.TabIndex = 41
+        '
         'ordenproduccioncocinados
         '
         Me.ClientSize = New System.Drawing.Size(792, 386)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.cmdNuevo)
+        Me.Controls.Add(Me.dgProductos)
         Me.Controls.Add(Me.TextBox2)
         Me.Controls.Add(Me.TextBox5)
         Me.Controls.Add(Me.Label7)

@@ -489,7 +489,7 @@ Partial Public Class OrdenProduccionCocinados
 
             If TextBox3.Tag <> 0 Then
                 Dim Valor_Comprobante As String = "0"
-                Valor_Comprobante = funcion.Descripcion_Tabla("PRODUCCIONES", "TIPOCOMPROBANTE", "CODCOMPROBANTE", TextBox3.Tag, Stock.EmpCodigo)
+                Valor_Comprobante = funcion.Descripcion_Tabla("PRODUCCIONES", "TIPOCOMPROBANTE", "CODCOMPROBANTE", TextBox3.Tag, EmpCodigo)
                 ' A voucher type whose PRODUCCIONES column is "0" is refused before any number is
                 ' taken. The field keeps its value and gets focus back.
                 If Valor_Comprobante = "0" Then

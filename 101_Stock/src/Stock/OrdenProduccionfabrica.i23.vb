@@ -236,17 +236,8 @@ Partial Public Class OrdenProduccionfabrica
     End Sub
 
     Private Sub MakeStyleProductos()
-        Dim estilo As New DataGridTableStyle With {.MappingName = "dtProductos", .AlternatingBackColor = Color.LightGray, .AllowSorting = False,
-                                                   .ReadOnly = True, .SelectionBackColor = Color.PaleGreen}
-        For Each columna In {({"CODIGOBARRA", "Producto", 150}), ({"PRODUCTO", "", Me.Width - 720}), ({"MEDIDA", "Medida", 150}),
-                             ({"CANTIDAD", "Cantidad", 100}), ({"COSTO", "Costo", 100}), ({"TOTAL", "Total", 100})}
-            Dim col As New DataGridTextBoxColumn With {.MappingName = CStr(columna(0)), .HeaderText = CStr(columna(1)), .Width = CInt(columna(2))}
-            If {"CANTIDAD", "COSTO", "TOTAL"}.Contains(col.MappingName) Then col.Alignment = HorizontalAlignment.Right
-            estilo.GridColumnStyles.Add(col)
-        Next
-        dgProductos.ReadOnly = True
-        dgProductos.TableStyles.Clear()
-        dgProductos.TableStyles.Add(estilo)
+        EstiloProductos(dgProductos, ({"CODIGOBARRA", "Producto", 150}), ({"PRODUCTO", "", Me.Width - 720}), ({"MEDIDA", "Medida", 150}),
+                        ({"CANTIDAD", "Cantidad", 100}), ({"COSTO", "Costo", 100}), ({"TOTAL", "Total", 100}))
     End Sub
 
     ''' <summary>Empties the raw material's fields (product, quantity, cost, measure and branch).</summary>
@@ -256,9 +247,7 @@ Partial Public Class OrdenProduccionfabrica
 
     ''' <summary>Selects the raw materials that no branch supplies yet (branch 0), so that one is given.</summary>
     Private Sub SeleccionarMateriaPrima()
-        For n As Integer = 0 To dtMateriaPrima.Rows.Count - 1
-            If Val(dtMateriaPrima.Rows(n)("CODSUCURSAL")) = 0 Then dgMateriaPrima.Select(n) Else dgMateriaPrima.UnSelect(n)
-        Next
+        SinSucursal(dgMateriaPrima, dtMateriaPrima)
     End Sub
 
     ''' <summary>Each raw material's amount at its average cost, once its branch or quantity changed.</summary>
@@ -280,16 +269,7 @@ Partial Public Class OrdenProduccionfabrica
 
     ''' <summary>Prints the order on the voucher's printer of this machine, after asking.</summary>
     Private Sub Imprimir()
-        If nomImpresora = "" Or nomImpresora = "0" Then
-            Mensaje("Comprobante no impreso", WinPopup1)
-            Exit Sub
-        End If
-        If MsgBox("¿Desea imprimir este comprobante?", 4 + 32, "Orden de Producción") <> vbYes Then Exit Sub
-        Mensaje("Imprimiendo comprobante", WinPopup1)
-        reporte = New Reportes.impOrdenProduccion
-        reporte.SetDataSource(informe.ImpOrdenProduccionFabrica(Val(TextBox1.Text), canDecimalesRedondeo))
-        reporte.PrintOptions.PrinterName = nomImpresora
-        reporte.PrintToPrinter(1, False, 0, 0)
+        ImprimirOrdenProduccion(Function() informe.ImpOrdenProduccionFabrica(Val(TextBox1.Text), canDecimalesRedondeo), WinPopup1)
     End Sub
 
     ''' <summary>The company's default currency and its rate for the order's date.</summary>
@@ -308,27 +288,13 @@ Partial Public Class OrdenProduccionfabrica
 
     ''' <summary>The currency's selling rates for the order's date; a message when it has none.</summary>
     Private Sub MonedaCotizacion()
-        Try
-            DecimalMoneda()
-            Dim cotizacion As DataTable = funcion.Moneda_Cotizacion(EmpCodigo, TextBox8.Tag, Fecha1.FechaCadena).Tables("Table")
-            TxtMoneda1.TextoSQL(cotizacion.Rows(0)("Cotizacion1venta"))
-            TxtMoneda2.TextoSQL(cotizacion.Rows(0)("Cotizacion2venta"))
-        Catch
-        Finally
-            If TxtMoneda1.Text = "0" Or TxtMoneda2.Text = "0" Then
-                Mensaje("No existe una cotización cargada para la fecha " & Fecha1.FechaCadena & " , por favor ingrese una", WinPopup1)
-            End If
-        End Try
+        DecimalMoneda()
+        CotizacionOrden(TextBox8, Fecha1, TxtMoneda1, TxtMoneda2, WinPopup1)
     End Sub
 
     ''' <summary>The decimals of the rates (the company's) and of the amounts (the currency's).</summary>
     Private Sub DecimalMoneda()
-        Dim decimalesCotizacion As String = If(funcion.DecimalPrincipal(EmpCodigo), CStr(CANDECIMALESIMPORTE), "0")
-        TxtMoneda1.TxtMonedaDecimales = decimalesCotizacion
-        TxtMoneda2.TxtMonedaDecimales = decimalesCotizacion
-        canDecimalesRedondeo = If(funcion.Descripcion_Tabla("DECIMALES", "MONEDA", "CODMONEDA", TextBox8.Tag, EmpCodigo) = "0", 0, CANDECIMALESIMPORTE)
-        TxtMoneda5.TxtMonedaDecimales = canDecimalesRedondeo
-        TxtMoneda9.TxtMonedaDecimales = canDecimalesRedondeo
+        canDecimalesRedondeo = DecimalesOrden(TextBox8, TxtMoneda1, TxtMoneda2, TxtMoneda5, TxtMoneda9)
     End Sub
 
 End Class

@@ -1,7 +1,8 @@
 Namespace Stock
 ''' <summary>
 ''' What the preparation and production order screens do alike: their background's colours, kept in
-''' ElriVo.xml beside the program, and the preparation orders' tables and boxes.
+''' ElriVo.xml beside the program, the preparation orders' tables and boxes, and the production
+''' orders' products' grid, raw materials without a branch, currency and printout.
 ''' </summary>
 Partial Module Pantallas
 
@@ -123,6 +124,71 @@ Partial Module Pantallas
             grilla.TableStyles.Clear()
             grilla.DataSource = Nothing
         Next
+    End Sub
+
+    ''' <summary>The products' grid of a production order (table dtProductos): the columns given as (column, header, width).</summary>
+    Public Sub EstiloProductos(ByVal grilla As DataGrid, ByVal ParamArray columnas()() As Object)
+        Dim estilo As New DataGridTableStyle With {.MappingName = "dtProductos", .AlternatingBackColor = Color.LightGray, .AllowSorting = False,
+                                                   .ReadOnly = True, .SelectionBackColor = Color.PaleGreen}
+        For Each columna In columnas
+            Dim col As New DataGridTextBoxColumn With {.MappingName = CStr(columna(0)), .HeaderText = CStr(columna(1)), .Width = CInt(columna(2))}
+            If {"CANTIDAD", "COSTO", "TOTAL"}.Contains(col.MappingName) Then col.Alignment = HorizontalAlignment.Right
+            estilo.GridColumnStyles.Add(col)
+        Next
+        grilla.ReadOnly = True
+        grilla.TableStyles.Clear()
+        grilla.TableStyles.Add(estilo)
+    End Sub
+
+    ''' <summary>Selects the raw materials of a production order that no branch supplies yet (branch 0), so that one is given.</summary>
+    Public Sub SinSucursal(ByVal grilla As DataGrid, ByVal materiaPrima As DataTable)
+        For n As Integer = 0 To materiaPrima.Rows.Count - 1
+            If Val(materiaPrima.Rows(n)("CODSUCURSAL")) = 0 Then grilla.Select(n) Else grilla.UnSelect(n)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A production order's currency's decimals: the rates' (the company's) and the amounts' (the
+    ''' currency's), which it returns.
+    ''' </summary>
+    Public Function DecimalesOrden(ByVal moneda As TextBox, ByVal cotizacion1 As TxtMoneda.TxtMoneda, ByVal cotizacion2 As TxtMoneda.TxtMoneda,
+                                   ByVal ParamArray importes() As TxtMoneda.TxtMoneda) As Integer
+        Dim decimalesCotizacion As String = If(funcion.DecimalPrincipal(EmpCodigo), CStr(CANDECIMALESIMPORTE), "0")
+        cotizacion1.TxtMonedaDecimales = decimalesCotizacion
+        cotizacion2.TxtMonedaDecimales = decimalesCotizacion
+        Dim decimales As Integer = If(funcion.Descripcion_Tabla("DECIMALES", "MONEDA", "CODMONEDA", moneda.Tag, EmpCodigo) = "0", 0, CANDECIMALESIMPORTE)
+        For Each importe In importes
+            importe.TxtMonedaDecimales = decimales
+        Next
+        Return decimales
+    End Function
+
+    ''' <summary>A production order's currency's selling rates for the date in the rate boxes; a message when it has none.</summary>
+    Public Sub CotizacionOrden(ByVal moneda As TextBox, ByVal fecha As Fecha.Fecha, ByVal cotizacion1 As TxtMoneda.TxtMoneda, ByVal cotizacion2 As TxtMoneda.TxtMoneda,
+                               ByVal win As WinPopup.WinPopup)
+        Try
+            Dim cotizacion As DataTable = funcion.Moneda_Cotizacion(EmpCodigo, moneda.Tag, fecha.FechaCadena).Tables("Table")
+            cotizacion1.TextoSQL(cotizacion.Rows(0)("Cotizacion1venta"))
+            cotizacion2.TextoSQL(cotizacion.Rows(0)("Cotizacion2venta"))
+        Catch
+        End Try
+        If cotizacion1.Text = "0" Or cotizacion2.Text = "0" Then
+            Mensaje("No existe una cotización cargada para la fecha " & fecha.FechaCadena & " , por favor ingrese una", win)
+        End If
+    End Sub
+
+    ''' <summary>Prints a production order's data on the voucher's printer of this machine (nomImpresora), after asking.</summary>
+    Public Sub ImprimirOrdenProduccion(ByVal datos As Func(Of DataSet), ByVal win As WinPopup.WinPopup)
+        If nomImpresora = "" Or nomImpresora = "0" Then
+            Mensaje("Comprobante no impreso", win)
+            Exit Sub
+        End If
+        If MsgBox("¿Desea imprimir este comprobante?", 4 + 32, "Orden de Producción") <> vbYes Then Exit Sub
+        Mensaje("Imprimiendo comprobante", win)
+        reporte = New Reportes.impOrdenProduccion
+        reporte.SetDataSource(datos())
+        reporte.PrintOptions.PrinterName = nomImpresora
+        reporte.PrintToPrinter(1, False, 0, 0)
     End Sub
 
 End Module
