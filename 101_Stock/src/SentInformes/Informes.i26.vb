@@ -849,5 +849,25 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Cheques de caja "
+
+    ''' <summary>
+    ''' Cheques Especiales: the cheques that the registers (C) of condicionesIngreso received with
+    ''' their income (I) and those that they paid out (E, CAJAEGRESOS with a cheque number) in
+    ''' condicionesEgreso, by register and date.
+    ''' </summary>
+    Public Function infRangoPlanillaCaja(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicionesIngreso As String, ByVal condicionesEgreso As String) As DataSet
+        Return LlenarInforme("PlanillaCaja", "SELECT * FROM (SELECT 'RECIBIDO' AS TIPO, RTRIM(C.NUMEROCAJA) AS NUMEROCAJA, I.FECINGRESO AS FECHAORDEN, " &
+            "CONVERT(VARCHAR(10), I.FECINGRESO, 103) AS FECHA, RTRIM(CH.NUMCHEQUE) AS NUMCHEQUE, ISNULL(RTRIM(B.DESBANCO), '') AS BANCO, " &
+            "ISNULL(RTRIM(CH.LIBRADOR), '') AS LIBRADOR, ISNULL(CH.IMPORTE, 0) AS IMPORTE FROM CAJACHEQUESRECIBIDOS CH INNER JOIN CAJAINGRESOS I ON I.CODINGRESO = CH.CODINGRESO " &
+            "INNER JOIN CAJA C ON C.NUMCAJA = I.NUMCAJA LEFT JOIN BANCO B ON B.CODBANCO = CH.CODBANCO WHERE C.CODEMPRESA = @EMPRESA " & condicionesIngreso & " UNION ALL " &
+            "SELECT 'EMITIDO', RTRIM(C.NUMEROCAJA), E.FECHAMOVIMIENTO, CONVERT(VARCHAR(10), E.FECHAMOVIMIENTO, 103), RTRIM(E.NUMCHEQUE), '', ISNULL(RTRIM(E.OBSERVACION), ''), " &
+            "ISNULL(E.IMPORTE, 0) FROM CAJAEGRESOS E INNER JOIN CAJA C ON C.NUMCAJA = E.NUMCAJA " &
+            "WHERE C.CODEMPRESA = @EMPRESA AND ISNULL(E.NUMCHEQUE, '') <> '' " & condicionesEgreso & ") X ORDER BY NUMEROCAJA, FECHAORDEN, TIPO",
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace

@@ -562,7 +562,7 @@ Partial Public Class RangoChequesEspeciales
         End If
         If TextBox1.Text.Trim.Length <> 0 And TextBox2.Text.Trim.Length = 0 Then
             condicionesIngreso += "AND I.FECINGRESO >= CAST('" + TextBox1.Text.Trim + "' AS DATETIME) "
-            condicionesIngreso += "AND E.FECHAMOVIMIENTO >= CAST('" + TextBox1.Text.Trim + "' AS DATETIME) "
+            condicionesEgreso += "AND E.FECHAMOVIMIENTO >= CAST('" + TextBox1.Text.Trim + "' AS DATETIME) "
         End If
         If TextBox1.Text.Trim.Length = 0 And TextBox2.Text.Trim.Length <> 0 Then
             condicionesIngreso += "AND I.FECINGRESO <= CAST('" + TextBox2.Text.Trim + "' AS DATETIME) "
