@@ -869,5 +869,25 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Resumen por sucursal "
+
+    ''' <summary>
+    ''' Resumen por Sucursal: for each branch (S) and day, what its registers (C) took in (CI, of
+    ''' condiciones) and the sales they collected (V, of condicionVenta).
+    ''' </summary>
+    Public Function infRangoDiarioCaja(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String, ByVal condicionVenta As String) As DataSet
+        Return LlenarInforme("DiarioCaja", "SELECT NUMSUCURSAL, DESSUCURSAL, DIA, CONVERT(VARCHAR(10), DIA, 103) AS FECHA, SUM(COBRADO) AS COBRADO, SUM(VENDIDO) AS VENDIDO FROM (" &
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, CAST(CI.FECINGRESO AS DATE) AS DIA, ISNULL(CI.IMPORTE, 0) AS COBRADO, 0 AS VENDIDO " &
+            "FROM CAJAINGRESOS CI INNER JOIN CAJA C ON C.NUMCAJA = CI.NUMCAJA INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
+            "WHERE CI.CODEMPRESA = @EMPRESA " & condiciones & " UNION ALL " &
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL), CAST(V.FECHAVENTA AS DATE), 0, ISNULL(V.TOTALVENTA, 0) FROM VENTAS V " &
+            "INNER JOIN CAJAFACTURASCOBRADAS CF ON CF.CODVENTA = V.CODVENTA INNER JOIN CAJAINGRESOS CI ON CI.CODINGRESO = CF.CODINGRESO " &
+            "INNER JOIN CAJA C ON C.NUMCAJA = CI.NUMCAJA INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condicionVenta & ") X GROUP BY NUMSUCURSAL, DESSUCURSAL, DIA ORDER BY NUMSUCURSAL, DIA",
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
