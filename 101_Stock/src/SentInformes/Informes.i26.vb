@@ -889,5 +889,25 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Costo de compras por producto "
+
+    ''' <summary>
+    ''' Compras por Costo de Producto: for each product bought in the purchases (C) of the dates and
+    ''' branches (S) of condiciones, the quantity, the lowest, highest and average unit cost and the
+    ''' total.
+    ''' </summary>
+    Public Function infRangoCompraCostoProducto(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                ByVal condiciones As String) As DataSet
+        Return LlenarInforme("CompraCostoProducto", "SELECT RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, SUM(D.CANTIDADCOMPRA) AS CANTIDAD, " &
+            "MIN(D.COSTOUNITARIO) AS COSTOMINIMO, MAX(D.COSTOUNITARIO) AS COSTOMAXIMO, " &
+            "CASE WHEN SUM(D.CANTIDADCOMPRA) = 0 THEN 0 ELSE SUM(D.CANTIDADCOMPRA * D.COSTOUNITARIO) / SUM(D.CANTIDADCOMPRA) END AS COSTOPROMEDIO, " &
+            "SUM(D.CANTIDADCOMPRA * D.COSTOUNITARIO) AS TOTAL FROM COMPRAS C INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
+            "WHERE C.CODEMPRESA = @EMPRESA " & condiciones & " GROUP BY P.CODIGOBARRA, P.DESPRODUCTO ORDER BY CODIGO",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
