@@ -909,5 +909,28 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Comisión por fecha "
+
+    ''' <summary>
+    ''' Comisión de Vendedores Detallada por Fecha: for each seller (VE) and day, what it sold (V, of
+    ''' condiciones) less its returns (D, of condicionesDevolucion), and its commission at its
+    ''' percentage (VENDEDOR.PORCOMISION).
+    ''' </summary>
+    Public Function infComisionFecha(ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                     ByVal condiciones As String, ByVal condicionesDevolucion As String) As DataSet
+        Return LlenarInforme("ComisionFecha", "SELECT NUMVENDEDOR, DESVENDEDOR, DIA, CONVERT(VARCHAR(10), DIA, 103) AS FECHA, SUM(VENDIDO) AS VENDIDO, SUM(DEVUELTO) AS DEVUELTO, " &
+            "SUM(VENDIDO) - SUM(DEVUELTO) AS NETO, PORCOMISION, ROUND((SUM(VENDIDO) - SUM(DEVUELTO)) * PORCOMISION / 100, 0) AS COMISION FROM (" &
+            "SELECT VE.NUMVENDEDOR, RTRIM(VE.DESVENDEDOR) AS DESVENDEDOR, ISNULL(VE.PORCOMISION, 0) AS PORCOMISION, CAST(V.FECHAVENTA AS DATE) AS DIA, " &
+            "ISNULL(V.TOTALVENTA, 0) AS VENDIDO, 0 AS DEVUELTO FROM VENTAS V INNER JOIN VENDEDOR VE ON VE.CODVENDEDOR = V.CODVENDEDOR " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones & " UNION ALL " &
+            "SELECT VE.NUMVENDEDOR, RTRIM(VE.DESVENDEDOR), ISNULL(VE.PORCOMISION, 0), CAST(D.FECHADEVOLUCION AS DATE), 0, " &
+            "ISNULL((SELECT SUM(DD.CANTIDADDEVUELTA * DD.PRECIONETO) FROM DEVOLUCIONDETALLE DD WHERE DD.CODDEVOLUCION = D.CODDEVOLUCION), 0) " &
+            "FROM DEVOLUCION D INNER JOIN VENDEDOR VE ON VE.CODVENDEDOR = D.CODVENDEDOR WHERE D.CODEMPRESA = @EMPRESA " & condicionesDevolucion &
+            ") X GROUP BY NUMVENDEDOR, DESVENDEDOR, PORCOMISION, DIA ORDER BY NUMVENDEDOR, DIA",
+            "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
