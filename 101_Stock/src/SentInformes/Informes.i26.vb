@@ -849,5 +849,88 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Cheques de caja "
+
+    ''' <summary>
+    ''' Cheques Especiales: the cheques that the registers (C) of condicionesIngreso received with
+    ''' their income (I) and those that they paid out (E, CAJAEGRESOS with a cheque number) in
+    ''' condicionesEgreso, by register and date.
+    ''' </summary>
+    Public Function infRangoPlanillaCaja(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicionesIngreso As String, ByVal condicionesEgreso As String) As DataSet
+        Return LlenarInforme("PlanillaCaja", "SELECT * FROM (SELECT 'RECIBIDO' AS TIPO, RTRIM(C.NUMEROCAJA) AS NUMEROCAJA, I.FECINGRESO AS FECHAORDEN, " &
+            "CONVERT(VARCHAR(10), I.FECINGRESO, 103) AS FECHA, RTRIM(CH.NUMCHEQUE) AS NUMCHEQUE, ISNULL(RTRIM(B.DESBANCO), '') AS BANCO, " &
+            "ISNULL(RTRIM(CH.LIBRADOR), '') AS LIBRADOR, ISNULL(CH.IMPORTE, 0) AS IMPORTE FROM CAJACHEQUESRECIBIDOS CH INNER JOIN CAJAINGRESOS I ON I.CODINGRESO = CH.CODINGRESO " &
+            "INNER JOIN CAJA C ON C.NUMCAJA = I.NUMCAJA LEFT JOIN BANCO B ON B.CODBANCO = CH.CODBANCO WHERE C.CODEMPRESA = @EMPRESA " & condicionesIngreso & " UNION ALL " &
+            "SELECT 'EMITIDO', RTRIM(C.NUMEROCAJA), E.FECHAMOVIMIENTO, CONVERT(VARCHAR(10), E.FECHAMOVIMIENTO, 103), RTRIM(E.NUMCHEQUE), '', ISNULL(RTRIM(E.OBSERVACION), ''), " &
+            "ISNULL(E.IMPORTE, 0) FROM CAJAEGRESOS E INNER JOIN CAJA C ON C.NUMCAJA = E.NUMCAJA " &
+            "WHERE C.CODEMPRESA = @EMPRESA AND ISNULL(E.NUMCHEQUE, '') <> '' " & condicionesEgreso & ") X ORDER BY NUMEROCAJA, FECHAORDEN, TIPO",
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Resumen por sucursal "
+
+    ''' <summary>
+    ''' Resumen por Sucursal: for each branch (S) and day, what its registers (C) took in (CI, of
+    ''' condiciones) and the sales they collected (V, of condicionVenta).
+    ''' </summary>
+    Public Function infRangoDiarioCaja(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String, ByVal condicionVenta As String) As DataSet
+        Return LlenarInforme("DiarioCaja", "SELECT NUMSUCURSAL, DESSUCURSAL, DIA, CONVERT(VARCHAR(10), DIA, 103) AS FECHA, SUM(COBRADO) AS COBRADO, SUM(VENDIDO) AS VENDIDO FROM (" &
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, CAST(CI.FECINGRESO AS DATE) AS DIA, ISNULL(CI.IMPORTE, 0) AS COBRADO, 0 AS VENDIDO " &
+            "FROM CAJAINGRESOS CI INNER JOIN CAJA C ON C.NUMCAJA = CI.NUMCAJA INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
+            "WHERE CI.CODEMPRESA = @EMPRESA " & condiciones & " UNION ALL " &
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL), CAST(V.FECHAVENTA AS DATE), 0, ISNULL(V.TOTALVENTA, 0) FROM VENTAS V " &
+            "INNER JOIN CAJAFACTURASCOBRADAS CF ON CF.CODVENTA = V.CODVENTA INNER JOIN CAJAINGRESOS CI ON CI.CODINGRESO = CF.CODINGRESO " &
+            "INNER JOIN CAJA C ON C.NUMCAJA = CI.NUMCAJA INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condicionVenta & ") X GROUP BY NUMSUCURSAL, DESSUCURSAL, DIA ORDER BY NUMSUCURSAL, DIA",
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Costo de compras por producto "
+
+    ''' <summary>
+    ''' Compras por Costo de Producto: for each product bought in the purchases (C) of the dates and
+    ''' branches (S) of condiciones, the quantity, the lowest, highest and average unit cost and the
+    ''' total.
+    ''' </summary>
+    Public Function infRangoCompraCostoProducto(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                ByVal condiciones As String) As DataSet
+        Return LlenarInforme("CompraCostoProducto", "SELECT RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, SUM(D.CANTIDADCOMPRA) AS CANTIDAD, " &
+            "MIN(D.COSTOUNITARIO) AS COSTOMINIMO, MAX(D.COSTOUNITARIO) AS COSTOMAXIMO, " &
+            "CASE WHEN SUM(D.CANTIDADCOMPRA) = 0 THEN 0 ELSE SUM(D.CANTIDADCOMPRA * D.COSTOUNITARIO) / SUM(D.CANTIDADCOMPRA) END AS COSTOPROMEDIO, " &
+            "SUM(D.CANTIDADCOMPRA * D.COSTOUNITARIO) AS TOTAL FROM COMPRAS C INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
+            "WHERE C.CODEMPRESA = @EMPRESA " & condiciones & " GROUP BY P.CODIGOBARRA, P.DESPRODUCTO ORDER BY CODIGO",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Comisión por fecha "
+
+    ''' <summary>
+    ''' Comisión de Vendedores Detallada por Fecha: for each seller (VE) and day, what it sold (V, of
+    ''' condiciones) less its returns (D, of condicionesDevolucion), and its commission at its
+    ''' percentage (VENDEDOR.PORCOMISION).
+    ''' </summary>
+    Public Function infComisionFecha(ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                     ByVal condiciones As String, ByVal condicionesDevolucion As String) As DataSet
+        Return LlenarInforme("ComisionFecha", "SELECT NUMVENDEDOR, DESVENDEDOR, DIA, CONVERT(VARCHAR(10), DIA, 103) AS FECHA, SUM(VENDIDO) AS VENDIDO, SUM(DEVUELTO) AS DEVUELTO, " &
+            "SUM(VENDIDO) - SUM(DEVUELTO) AS NETO, PORCOMISION, ROUND((SUM(VENDIDO) - SUM(DEVUELTO)) * PORCOMISION / 100, 0) AS COMISION FROM (" &
+            "SELECT VE.NUMVENDEDOR, RTRIM(VE.DESVENDEDOR) AS DESVENDEDOR, ISNULL(VE.PORCOMISION, 0) AS PORCOMISION, CAST(V.FECHAVENTA AS DATE) AS DIA, " &
+            "ISNULL(V.TOTALVENTA, 0) AS VENDIDO, 0 AS DEVUELTO FROM VENTAS V INNER JOIN VENDEDOR VE ON VE.CODVENDEDOR = V.CODVENDEDOR " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones & " UNION ALL " &
+            "SELECT VE.NUMVENDEDOR, RTRIM(VE.DESVENDEDOR), ISNULL(VE.PORCOMISION, 0), CAST(D.FECHADEVOLUCION AS DATE), 0, " &
+            "ISNULL((SELECT SUM(DD.CANTIDADDEVUELTA * DD.PRECIONETO) FROM DEVOLUCIONDETALLE DD WHERE DD.CODDEVOLUCION = D.CODDEVOLUCION), 0) " &
+            "FROM DEVOLUCION D INNER JOIN VENDEDOR VE ON VE.CODVENDEDOR = D.CODVENDEDOR WHERE D.CODEMPRESA = @EMPRESA " & condicionesDevolucion &
+            ") X GROUP BY NUMVENDEDOR, DESVENDEDOR, PORCOMISION, DIA ORDER BY NUMVENDEDOR, DIA",
+            "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
