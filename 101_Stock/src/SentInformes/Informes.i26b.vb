@@ -2,8 +2,9 @@ Imports System.Data.SqlClient
 
 Namespace SentInformes
 ''' <summary>
-''' The reprints of the Reimpresión de Comprobantes screen: the sale's ticket that is not booked
-''' (NO_CONTABLE, and the same after a stay) and the self-printed invoice's data.
+''' The reprints of the Reimpresión de Comprobantes screen (the sale's ticket that is not booked,
+''' NO_CONTABLE and the same after a stay, and the self-printed invoice's data) and the ranking of
+''' the Ranking de Compras por Cantidad screen.
 ''' </summary>
 Partial Public Class Informes
 
@@ -36,6 +37,47 @@ Partial Public Class Informes
         Dim habilitacion As String = Escalar("SELECT CONVERT(VARCHAR(10), MAX(INICIOVALIDEZTIMBRADO), 103) " & punto, codComprobante, "@SUCURSAL", CStr(codSucursal), "@IP", ipMaquina)
         Dim vigencia As String = Escalar("SELECT CONVERT(VARCHAR(10), MAX(VALIDEZ), 103) " & punto, codComprobante, "@SUCURSAL", CStr(codSucursal), "@IP", ipMaquina)
         Return ImpfacturaautoimpresorDE(esquema, codEmpresa, Empresa(codEmpresa), codSucursal, desSucursal, codVenta, canDecimales, "", habilitacion, vigencia)
+    End Function
+
+    ''' <summary>
+    ''' Ranking de Compras por Cantidad: the products bought (condicion on V = COMPRAS, D, P, S, F, L, R,
+    ''' CT, SCT, MC, U and PRO, dates included) summed by quantity, the first cantidad of them in orden
+    ''' (DESC the most bought), then the first cantidadCosto of those by their highest unit cost in
+    ''' ordenFinal (0 keeps them all); amounts to the currency at its rate (cotizacion) and decimals.
+    ''' Proveedores holds the first cantidadProveedores suppliers of their range (condicionProveedores,
+    ''' its own WHERE on PRO) by the quantity bought of them, in orden (0 keeps them all).
+    ''' </summary>
+    Public Function infRankingCompraCantidad(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desFamiliaDesde As String, ByVal desFamiliaHasta As String,
+                                             ByVal desLineaDesde As String, ByVal desLineaHasta As String, ByVal desRubroDesde As String, ByVal desRubroHasta As String,
+                                             ByVal desProductoDesde As String, ByVal desProductoHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                             ByVal moneda As Object, ByVal desMoneda As String, ByVal decimales As Integer, ByVal cotizacion As String, ByVal cantidad As Decimal,
+                                             ByVal orden As String, ByVal producto1 As String, ByVal producto2 As String, ByVal producto3 As String,
+                                             ByVal desCategoriaDesde As String, ByVal desCategoriaHasta As String, ByVal desSubCategoriaDesde As String, ByVal desSubCategoriaHasta As String,
+                                             ByVal desMarcaDesde As String, ByVal desMarcaHasta As String, ByVal condicion As String, ByVal cantidadProveedores As Decimal,
+                                             ByVal cantidadCosto As Decimal, ByVal ordenFinal As String, ByVal condicionProveedores As String) As DataSet
+        Dim tasa As Decimal = CDec(Val(Replace(cotizacion, ",", "")))
+        If tasa <= 0 Then tasa = 1
+        Dim compras As String = "FROM COMPRAS V INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = V.CODCOMPRA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL INNER JOIN PROVEEDOR PRO ON PRO.CODPROVEEDOR = V.CODPROVEEDOR " &
+            "LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
+            "LEFT JOIN CATEGORIAPRODUCTO CT ON CT.CODCATEGORIA = P.CODCATEGORIA LEFT JOIN SUBCATEGORIAPRODUCTO SCT ON SCT.CODSUBCATEGORIA = P.CODSUBCATEGORIA " &
+            "LEFT JOIN MARCA MC ON MC.CODMARCA = P.CODMARCA LEFT JOIN UNIDADMEDIDA U ON U.CODMEDIDA = P.CODMEDIDA " &
+            "WHERE V.CODEMPRESA = @EMPRESA " & condicion
+        Dim ds As DataSet = LlenarInforme("RankingCompraCantidad", "SELECT " & If(cantidadCosto > 0, "TOP " & CInt(cantidadCosto) & " ", "") & "X.* FROM (" &
+            "SELECT TOP " & CInt(cantidad) & " RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, SUM(D.CANTIDADCOMPRA) AS CANTIDAD, " &
+            "ROUND(MAX(D.COSTOUNITARIO) / @TASA, @DECIMALES) AS COSTO, ROUND(SUM(D.CANTIDADCOMPRA * D.COSTOUNITARIO) / @TASA, @DECIMALES) AS IMPORTE " &
+            compras & "GROUP BY P.CODIGOBARRA, P.DESPRODUCTO ORDER BY CANTIDAD " & If(orden = "ASC", "ASC", "DESC") & ") X ORDER BY X.COSTO " & If(ordenFinal = "ASC", "ASC", "DESC"),
+            "@TASA", tasa, "@DECIMALES", decimales, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+            "DESDEFAMILIA", desFamiliaDesde, "HASTAFAMILIA", desFamiliaHasta, "DESDELINEA", desLineaDesde, "HASTALINEA", desLineaHasta, "DESDERUBRO", desRubroDesde, "HASTARUBRO", desRubroHasta,
+            "DESDEPRODUCTO", desProductoDesde, "HASTAPRODUCTO", desProductoHasta, "DESDECATEGORIA", desCategoriaDesde, "HASTACATEGORIA", desCategoriaHasta,
+            "DESDESUBCATEGORIA", desSubCategoriaDesde, "HASTASUBCATEGORIA", desSubCategoriaHasta, "DESDEMARCA", desMarcaDesde, "HASTAMARCA", desMarcaHasta)
+        Dim proveedores As DataSet = LlenarInforme("Proveedores", "SELECT " & If(cantidadProveedores > 0, "TOP " & CInt(cantidadProveedores) & " ", "") &
+            "PRO.NUMPROVEEDOR, RTRIM(ISNULL(PRO.NOMBRE, '')) + ' ' + RTRIM(ISNULL(PRO.APELLIDO, '')) AS PROVEEDOR, " &
+            "(SELECT ISNULL(SUM(D.CANTIDADCOMPRA), 0) FROM COMPRAS V INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = V.CODCOMPRA " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND V.CODPROVEEDOR = PRO.CODPROVEEDOR) AS CANTIDAD FROM PROVEEDOR PRO " & condicionProveedores &
+            " ORDER BY CANTIDAD " & If(orden = "ASC", "ASC", "DESC"))
+        ds.Tables.Add(proveedores.Tables(0).Copy())
+        Return ds
     End Function
 
 End Class
