@@ -4,7 +4,7 @@ Namespace SentInformes
 ''' <summary>
 ''' The reprints of the Reimpresión de Comprobantes screen (the sale's ticket that is not booked,
 ''' NO_CONTABLE and the same after a stay, and the self-printed invoice's data) and the ranking of
-''' the Ranking de Compras por Cantidad screen.
+''' the Ranking de Compras por Cantidad screen, and the printed replenishment.
 ''' </summary>
 Partial Public Class Informes
 
@@ -78,6 +78,24 @@ Partial Public Class Informes
             " ORDER BY CANTIDAD " & If(orden = "ASC", "ASC", "DESC"))
         ds.Tables.Add(proveedores.Tables(0).Copy())
         Return ds
+    End Function
+
+    ''' <summary>
+    ''' The printed replenishment (imptransferencia, as a transfer is printed): Cabecera holds company,
+    ''' branch of origin, voucher, number, date, destination and observation (Campo1-7) and the total
+    ''' at last cost (Numero1); Detalle a row a line (barcode, description, quantity, last cost, amount),
+    ''' rounded to canDecimales.
+    ''' </summary>
+    Public Function ImpReposicion(ByVal codReposicion As Long, ByVal canDecimales As Integer) As DataSet
+        Dim cabecera As String = "SELECT @EMPRESADES AS Campo1, RTRIM(S.DESSUCURSAL) AS Campo2, RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS Campo3, RTRIM(R.NUMREPOSICION) AS Campo4, " &
+               "CONVERT(VARCHAR(10), R.FECHAREPOSICION, 103) AS Campo5, RTRIM(ISNULL(D.DESSUCURSAL, '')) AS Campo6, RTRIM(ISNULL(R.OBSERVACION, '')) AS Campo7, " &
+               "(SELECT ROUND(ISNULL(SUM(CANTIDADREPOSICION * ISNULL(COSTOULTIMO, 0)), 0), @DECIMALES) FROM REPOSICIONDETALLE WHERE CODREPOSICION = R.CODREPOSICION) AS Numero1 " &
+               "FROM REPOSICION R INNER JOIN SUCURSAL S ON S.CODSUCURSAL = R.CODSUCURSAL LEFT JOIN SUCURSAL D ON D.CODSUCURSAL = R.SUCURSALDESTINO " &
+               "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = R.CODCOMPROBANTE WHERE R.CODREPOSICION = @CODIGO AND R.CODEMPRESA = @EMPRESA"
+        Dim detalle As String = "SELECT RTRIM(P.CODIGOBARRA) AS Campo1, RTRIM(P.DESPRODUCTO) AS Campo2, D.CANTIDADREPOSICION AS Numero1, " &
+               "ROUND(ISNULL(D.COSTOULTIMO, 0), @DECIMALES) AS Numero2, ROUND(D.CANTIDADREPOSICION * ISNULL(D.COSTOULTIMO, 0), @DECIMALES) AS Numero3 FROM REPOSICIONDETALLE D " &
+               "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE D.CODREPOSICION = @CODIGO ORDER BY D.LINEANUMERO"
+        Return Comprobante("", cabecera, detalle, empCodigo, Empresa(empCodigo), "", codReposicion, canDecimales)
     End Function
 
 End Class
