@@ -34,5 +34,38 @@ Partial Public Class Informes
         ImprimirTicket_NUEVO(impresora, codVenta, codSucursal, cobrador, canDecimales, codEmpresa, vuelto, "", puerto, nroTimbrado, fechaValidez, texto:=texto)
     End Sub
 
+    ''' <summary>
+    ''' Ventas por Local: the quantity and amount sold of each product (porCodigoMadre: of each
+    ''' mother code, the first six characters of the barcode) in each branch, for the ranges of
+    ''' condicion (on S, P, F, L, R and V). The texts are the report's header.
+    ''' </summary>
+    Public Function infVentasPorLocal(ByVal condicion As String, ByVal porCodigoMadre As Boolean, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                      ByVal desProductoDesde As String, ByVal desProductoHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String) As DataSet
+        Dim producto As String = If(porCodigoMadre, "LEFT(RTRIM(P.CODIGOBARRA), 6)", "RTRIM(P.CODIGOBARRA)")
+        Dim descripcion As String = If(porCodigoMadre, "MAX(RTRIM(P.DESPRODUCTO))", "RTRIM(P.DESPRODUCTO)")
+        Return LlenarInforme("VentasPorLocal", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " & producto & " AS CODIGOBARRA, " & descripcion & " AS DESPRODUCTO, " &
+            "SUM(D.CANTIDADVENTA) AS CANTIDAD, SUM(D.CANTIDADVENTA * D.PRECIOVENTABRUTO) AS IMPORTE " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA " &
+            "LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condicion &
+            "GROUP BY S.NUMSUCURSAL, S.DESSUCURSAL, " & producto & If(porCodigoMadre, "", ", P.DESPRODUCTO") & " ORDER BY S.NUMSUCURSAL, CODIGOBARRA",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDEPRODUCTO", desProductoDesde, "HASTAPRODUCTO", desProductoHasta,
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Verificación de Carga de Productos: the products entered in the dates of condicion (on
+    ''' P.FECHAINGRESO), with their family, line and category, by date of entry.
+    ''' </summary>
+    Public Function infVerificacionCargaProductos(ByVal condicion As String, ByVal fechaDesde As String, ByVal fechaHasta As String) As DataSet
+        Return LlenarInforme("VerificacionCargaProductos", "SELECT RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, " &
+            "ISNULL(RTRIM(F.DESFAMILIA), '') AS DESFAMILIA, ISNULL(RTRIM(L.DESLINEA), '') AS DESLINEA, ISNULL(RTRIM(R.DESRUBRO), '') AS DESRUBRO, " &
+            "CONVERT(VARCHAR(10), P.FECHAINGRESO, 103) AS FECHAINGRESO " &
+            "FROM PRODUCTOS P LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
+            "WHERE P.CODEMPRESA = @EMPRESA " & condicion & " ORDER BY P.FECHAINGRESO, P.CODIGOBARRA",
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
 End Class
 End Namespace
