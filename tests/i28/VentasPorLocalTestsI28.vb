@@ -7,8 +7,8 @@ Public Class I28Collection
 End Class
 
 ''' <summary>
-''' SentInformes.Informes.infVentasPorLocal as Ventas por Local and its mother-code copy first call it:
-''' the sales of each branch by product, or by mother code (the barcode's first six characters).
+''' SentInformes.Informes.infVentasPorLocal and infVentasyDevoluciones as Ventas por Local (and its mother-code copy) and Ventas y Devoluciones first call them:
+''' the sales of each branch by product, or by mother code (the barcode's first six characters), and the returns of the sales by brand.
 ''' </summary>
 <Collection("i28")>
 Public Class VentasPorLocalTestsI28
@@ -20,9 +20,14 @@ Public Class VentasPorLocalTestsI28
                  "INSERT INTO SUCURSAL (CODSUCURSAL, CODEMPRESA, NUMSUCURSAL, DESSUCURSAL) VALUES (28, 1, '28', 'LOCAL 28') " &
                  "INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO) VALUES (2801, 1, '280001A', 'REMERA ROJA') " &
                  "INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO) VALUES (2802, 1, '280001B', 'REMERA AZUL') " &
-                 "INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODSUCURSAL, NUMVENTA, FECHAVENTA) VALUES (28, 1, 28, '001-001-0000028', '10/01/2024') " &
+                 "INSERT INTO CLIENTES (CODCLIENTE, CODEMPRESA, NUMCLIENTE, APELLIDO, NOMBRE) VALUES (28, 1, 'C28', 'PAEZ', 'LUIS') " &
+                 "INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODSUCURSAL, CODCLIENTE, NUMVENTA, FECHAVENTA) VALUES (28, 1, 28, 28, '001-001-0000028', '10/01/2024') " &
                  "INSERT INTO VENTASDETALLE (CODVENTA, LINEANUMERO, CODPRODUCTO, CANTIDADVENTA, PRECIOVENTABRUTO) VALUES (28, 1, 2801, 2, 1000) " &
-                 "INSERT INTO VENTASDETALLE (CODVENTA, LINEANUMERO, CODPRODUCTO, CANTIDADVENTA, PRECIOVENTABRUTO) VALUES (28, 2, 2802, 3, 1000) END", cnn).ExecuteNonQuery()
+                 "INSERT INTO VENTASDETALLE (CODVENTA, LINEANUMERO, CODPRODUCTO, CANTIDADVENTA, PRECIOVENTABRUTO) VALUES (28, 2, 2802, 3, 1000) " &
+                 "INSERT INTO MARCA (CODMARCA, CODEMPRESA, NUMMARCA, DESMARCA) VALUES (28, 1, '28', 'MARCA 28') " &
+                 "UPDATE PRODUCTOS SET CODMARCA = 28 WHERE CODPRODUCTO IN (2801, 2802) " &
+                 "INSERT INTO DEVOLUCION (CODDEVOLUCION, CODEMPRESA, CODVENTA) VALUES (28, 1, 28) " &
+                 "INSERT INTO DEVOLUCIONDETALLE (CODDEVOLUCION, LINEANUMERO, CODPRODUCTO, CANTIDADDEVUELTA, PRECIOBRUTO) VALUES (28, 1, 2802, 1, 1000) END", cnn).ExecuteNonQuery()
         End Using
     End Sub
 
@@ -35,6 +40,17 @@ Public Class VentasPorLocalTestsI28
         Dim madre = Assert.Single(porMadre.Rows.Cast(Of DataRow))
         Assert.Equal("280001", madre("CODIGOBARRA"))
         Assert.Equal(5000D, CDec(madre("IMPORTE")))
+    End Sub
+
+    <Fact>
+    Public Sub LasVentasYSusDevolucionesSeSumanPorMarca()
+        Dim informe As New SentInformes.Informes With {.empCodigo = 1, .empDescripcion = "EMPRESA"}
+        Dim filas = informe.infVentasyDevoluciones(" (V.FECHAVENTA BETWEEN CAST('2024-01-01' AS DATETIME) AND CAST('2024-01-31' AS DATETIME)) AND M.NUMMARCA IN ('28')", False, "", "", "", "").Tables(0)
+        Dim marca = Assert.Single(filas.Rows.Cast(Of DataRow))
+        Assert.Equal(5D, CDec(marca("VENDIDO")))
+        Assert.Equal(1D, CDec(marca("DEVUELTO")))
+        Dim porProducto = informe.infVentasyDevoluciones(" (V.FECHAVENTA BETWEEN CAST('2024-01-01' AS DATETIME) AND CAST('2024-01-31' AS DATETIME)) AND M.NUMMARCA IN ('28')", True, "", "", "", "").Tables(0)
+        Assert.Equal(2, porProducto.Rows.Count)
     End Sub
 
 End Class

@@ -67,5 +67,66 @@ Partial Public Class Informes
             "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
     End Function
 
+    ''' <summary>
+    ''' Ventas y Devoluciones: the quantity and amount sold and returned (the returns of those sales)
+    ''' of each brand (detalle: of each product of it), for the sales of condicion (its dates on V, first
+    ''' and without AND; sellers on VE, brands on M, products on P). The texts are the report's header.
+    ''' </summary>
+    Public Function infVentasyDevoluciones(ByVal condicion As String, ByVal detalle As Boolean, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                           ByVal desMarcas As String, ByVal desProductos As String) As DataSet
+        Dim columnas As String = "ISNULL(RTRIM(M.NUMMARCA), '') AS NUMMARCA, ISNULL(RTRIM(M.DESMARCA), '') AS DESMARCA" &
+            If(detalle, ", RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO", "")
+        Dim desde As String = "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = {0}.CODPRODUCTO LEFT JOIN MARCA M ON M.CODMARCA = P.CODMARCA " &
+            "LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = V.CODVENDEDOR WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 AND " & condicion
+        Dim grupo As String = "NUMMARCA, DESMARCA" & If(detalle, ", CODIGOBARRA, DESPRODUCTO", "")
+        Return LlenarInforme("VentasyDevoluciones", "SELECT " & grupo & ", SUM(VENDIDO) AS VENDIDO, SUM(IMPORTEVENDIDO) AS IMPORTEVENDIDO, " &
+            "SUM(DEVUELTO) AS DEVUELTO, SUM(IMPORTEDEVUELTO) AS IMPORTEDEVUELTO FROM (" &
+            "SELECT " & columnas & ", D.CANTIDADVENTA AS VENDIDO, D.CANTIDADVENTA * D.PRECIOVENTABRUTO AS IMPORTEVENDIDO, 0 AS DEVUELTO, 0 AS IMPORTEDEVUELTO " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA " & String.Format(desde, "D") &
+            " UNION ALL SELECT " & columnas & ", 0, 0, DL.CANTIDADDEVUELTA, DL.CANTIDADDEVUELTA * DL.PRECIOBRUTO " &
+            "FROM DEVOLUCION DV INNER JOIN DEVOLUCIONDETALLE DL ON DL.CODDEVOLUCION = DV.CODDEVOLUCION INNER JOIN VENTAS V ON V.CODVENTA = DV.CODVENTA " & String.Format(desde, "DL") &
+            ") X GROUP BY " & grupo & " ORDER BY " & grupo,
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "MARCAS", desMarcas, "PRODUCTOS", desProductos)
+    End Function
+
+    ''' <summary>
+    ''' Ventas por Marca y Cliente: a row a sale's line (Detalle), with its branch, seller, payment,
+    ''' customer, product (family, brand, line, category, supplier), date, cost, prices with and
+    ''' without VAT, discount, quantity, subtotals, price list and the branch's stock, for the dates and
+    ''' the ranges of condicion (on S, CL, VE, V, MA and PR). The codes and descriptions typed are the
+    ''' header; tipo, t1 (price type) and t2 (payment) the listing's kind.
+    ''' </summary>
+    Public Function infVentasMarcaCliente(ByVal decimales As Integer, ByVal sucursalDesde As String, ByVal desSucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalHasta As String,
+                                          ByVal clienteDesde As String, ByVal desClienteDesde As String, ByVal clienteHasta As String, ByVal desClienteHasta As String,
+                                          ByVal vendedorDesde As String, ByVal desVendedorDesde As String, ByVal vendedorHasta As String, ByVal desVendedorHasta As String,
+                                          ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal marcaDesde As String, ByVal desMarcaDesde As String,
+                                          ByVal marcaHasta As String, ByVal desMarcaHasta As String, ByVal proveedorDesde As String, ByVal desProveedorDesde As String,
+                                          ByVal proveedorHasta As String, ByVal desProveedorHasta As String, ByVal condicion As String, ByVal tipo As Byte, ByVal t1 As Byte, ByVal t2 As Byte) As DataSet
+        Dim fechas As String = If(fechaDesde.Trim <> "", "AND V.FECHAVENTA >= CONVERT(DATETIME, @FECHADESDE, 103) ", "") & If(fechaHasta.Trim <> "", "AND V.FECHAVENTA <= CONVERT(DATETIME, @FECHAHASTA, 103) ", "")
+        Dim sinIva As String = "D.PRECIOVENTABRUTO / (1 + ISNULL(D.IVA, 0) / 100.0)"
+        Return LlenarInforme("Detalle", "SELECT RTRIM(S.NUMSUCURSAL) AS Campo1, RTRIM(S.DESSUCURSAL) AS Campo11, ISNULL(RTRIM(VE.NUMVENDEDOR), '') AS Campo15, ISNULL(RTRIM(VE.DESVENDEDOR), '') AS Campo7, " &
+            "CASE WHEN V.MODALIDADPAGO = 1 THEN 'CREDITO' ELSE 'CONTADO' END AS Campo12, RTRIM(CL.NUMCLIENTE) AS Campo3, ISNULL(RTRIM(CL.NUMCEDULA), '') AS Campo17, " &
+            "RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, '')) AS Campo5, ISNULL(RTRIM(TC.DESTIPOCLIENTE), '') AS Campo27, ISNULL(RTRIM(Z.DESZONA), '') AS Campo4, " &
+            "ISNULL(RTRIM(CL.DIRECCION), '') AS Campo6, RTRIM(P.CODIGOBARRA) AS Campo18, RTRIM(P.DESPRODUCTO) AS Campo8, ISNULL(P.PESO, 0) AS Campo20, ISNULL(RTRIM(F.DESFAMILIA), '') AS Campo16, " &
+            "ISNULL(RTRIM(MA.DESMARCA), '') AS Campo26, ISNULL(RTRIM(L.DESLINEA), '') AS Campo22, ISNULL(RTRIM(R.DESRUBRO), '') AS Campo23, ISNULL(RTRIM(CP.DESCATEGORIA), '') AS Campo24, " &
+            "ISNULL(RTRIM(SC.DESSUBCATEGORIA), '') AS Campo25, ISNULL(RTRIM(PR.NUMPROVEEDOR), '') AS Campo28, RTRIM(ISNULL(PR.APELLIDO, '')) + ' ' + RTRIM(ISNULL(PR.NOMBRE, '')) AS Campo29, " &
+            "CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS Campo2, MONTH(V.FECHAVENTA) AS Campo13, YEAR(V.FECHAVENTA) AS Campo14, ROUND(ISNULL(D.COSTOPROMEDIO, 0), @DECIMALES) AS Numero6, " &
+            "ROUND(" & sinIva & ", @DECIMALES) AS Numero8, ISNULL(D.IVA, 0) AS Campo19, ROUND(D.PRECIOVENTABRUTO, @DECIMALES) AS Numero9, ROUND(ISNULL(D.[DESC], 0), @DECIMALES) AS Numero5, " &
+            "D.CANTIDADVENTA AS Numero1, ROUND(D.CANTIDADVENTA * " & sinIva & ", @DECIMALES) AS Numero10, ROUND(D.CANTIDADVENTA * D.PRECIOVENTABRUTO, @DECIMALES) AS Numero7, " &
+            "ISNULL(RTRIM(TL.DESLISTA), '') AS Campo21, ISNULL(PS.CANTIDAD, 0) AS Campo30 " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL INNER JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = V.CODVENDEDOR " &
+            "LEFT JOIN TIPOCLIENTE TC ON TC.CODTIPOCLIENTE = CL.CODTIPOCLIENTE LEFT JOIN ZONA Z ON Z.CODZONA = CL.CODZONA LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA " &
+            "LEFT JOIN MARCA MA ON MA.CODMARCA = P.CODMARCA LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
+            "LEFT JOIN CATEGORIAPRODUCTO CP ON CP.CODCATEGORIA = P.CODCATEGORIA LEFT JOIN SUBCATEGORIAPRODUCTO SC ON SC.CODSUBCATEGORIA = P.CODSUBCATEGORIA " &
+            "LEFT JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = P.CODPROVEEDOR LEFT JOIN TIPOLISTA TL ON TL.CODLISTA = V.CODLISTA " &
+            "LEFT JOIN PRODUCTOSUCURSAL PS ON PS.CODPRODUCTO = P.CODPRODUCTO AND PS.CODSUCURSAL = V.CODSUCURSAL " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & fechas & condicion & "ORDER BY S.NUMSUCURSAL, V.FECHAVENTA, V.NUMVENTA",
+            "@DECIMALES", decimales, "@FECHADESDE", fechaDesde, "@FECHAHASTA", fechaHasta, "TIPO", tipo, "T1", t1, "T2", t2,
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta,
+            "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta, "DESDEMARCA", desMarcaDesde, "HASTAMARCA", desMarcaHasta,
+            "DESDEPROVEEDOR", desProveedorDesde, "HASTAPROVEEDOR", desProveedorHasta)
+    End Function
+
 End Class
 End Namespace
