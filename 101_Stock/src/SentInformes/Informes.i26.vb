@@ -617,5 +617,320 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Estadísticos "
+
+    ''' <summary>
+    ''' Estadístico de Compras por Cantidad: the quantities bought (purchases in force) of each
+    ''' product in each branch and month from fechaDesde to fechaHasta (dd/MM/yyyy); the condition
+    ''' uses C, S, P, F, L, R, CO (COLOR) and TA (TALLE).
+    ''' </summary>
+    Public Function infEstadisticoComprasCantidad(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicion As String) As DataSet
+        Return LlenarInforme("EstadisticoComprasCantidad", "SELECT RTRIM(MAX(S.DESSUCURSAL)) AS SUCURSAL, RTRIM(MAX(P.CODIGOBARRA)) AS CODIGOBARRA, RTRIM(MAX(P.DESPRODUCTO)) AS DESPRODUCTO, " &
+            "YEAR(C.FECHACOMPRA) * 100 + MONTH(C.FECHACOMPRA) AS MES, SUM(ISNULL(D.CANTIDADCOMPRA, 0)) AS CANTIDAD " &
+            "FROM COMPRAS C INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA " &
+            "LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO LEFT JOIN COLOR CO ON CO.NUMCOLOR = P.NUMCOLOR AND CO.CODEMPRESA = P.COL_CODEMPRESA " &
+            "LEFT JOIN TALLE TA ON TA.NUMTALLE = P.NUMTALLE AND TA.CODEMPRESA = P.TAL_CODEMPRESA WHERE C.CODEMPRESA = @EMPRESA " &
+            "AND C.FECHACOMPRA >= CAST(@DESDE AS DATETIME) AND C.FECHACOMPRA < DATEADD(DAY, 1, CAST(@HASTA AS DATETIME)) " & condicion &
+            " GROUP BY C.CODSUCURSAL, D.CODPRODUCTO, YEAR(C.FECHACOMPRA) * 100 + MONTH(C.FECHACOMPRA) ORDER BY SUCURSAL, DESPRODUCTO, MES",
+            "@DESDE", fechaDesde, "@HASTA", fechaHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Estadístico de Ventas por Importe: the amounts sold (sales V in force, customers CL, branch
+    ''' S of condiciones) in each month from fechaDesde to fechaHasta, by customer (porSucursal
+    ''' False) or by branch.
+    ''' </summary>
+    Public Function infEstadisticoVentasImporte(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String, ByVal porSucursal As Boolean) As DataSet
+        Dim grupo As String = If(porSucursal, "S.NUMSUCURSAL AS CODIGO, RTRIM(S.DESSUCURSAL) AS DESCRIPCION",
+                                 "RTRIM(CL.NUMCLIENTE) AS CODIGO, RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, '')) AS DESCRIPCION")
+        Return LlenarInforme("EstadisticoVentasImporte", "SELECT CODIGO, DESCRIPCION, MES, SUM(IMPORTE) AS IMPORTE FROM (" &
+            "SELECT " & grupo & ", " &
+            "YEAR(V.FECHAVENTA) * 100 + MONTH(V.FECHAVENTA) AS MES, ISNULL(V.TOTALVENTA, 0) AS IMPORTE FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "INNER JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " &
+            "AND V.FECHAVENTA >= CAST(@DESDE AS DATETIME) AND V.FECHAVENTA < DATEADD(DAY, 1, CAST(@HASTA AS DATETIME)) " & condiciones &
+            ") X GROUP BY CODIGO, DESCRIPCION, MES ORDER BY CODIGO, MES",
+            "@DESDE", fechaDesde, "@HASTA", fechaHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Estadístico Anual de Compras y Ventas: for each product (P, F, L, R of condiciones) and
+    ''' month from fechaDesde to fechaHasta, the quantities bought and sold.
+    ''' </summary>
+    Public Function infEstadisticoCompraVentaAnual(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String) As DataSet
+        Const producto As String = "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA " &
+            "LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO "
+        Return LlenarInforme("EstadisticoCompraVentaAnual", "SELECT CODIGOBARRA, DESPRODUCTO, MES, SUM(COMPRADO) AS COMPRADO, SUM(VENDIDO) AS VENDIDO FROM (" &
+            "SELECT RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, YEAR(C.FECHACOMPRA) * 100 + MONTH(C.FECHACOMPRA) AS MES, " &
+            "ISNULL(D.CANTIDADCOMPRA, 0) AS COMPRADO, 0 AS VENDIDO FROM COMPRAS C INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA " & producto &
+            "WHERE C.CODEMPRESA = @EMPRESA AND C.FECHACOMPRA >= CAST(@DESDE AS DATETIME) AND C.FECHACOMPRA < DATEADD(DAY, 1, CAST(@HASTA AS DATETIME)) " & condiciones & " UNION ALL " &
+            "SELECT RTRIM(P.CODIGOBARRA), RTRIM(P.DESPRODUCTO), YEAR(V.FECHAVENTA) * 100 + MONTH(V.FECHAVENTA), 0, ISNULL(D.CANTIDADVENTA, 0) " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA " & producto &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 AND V.FECHAVENTA >= CAST(@DESDE AS DATETIME) AND V.FECHAVENTA < DATEADD(DAY, 1, CAST(@HASTA AS DATETIME)) " & condiciones &
+            ") X GROUP BY CODIGOBARRA, DESPRODUCTO, MES ORDER BY CODIGOBARRA, MES",
+            "@DESDE", fechaDesde, "@HASTA", fechaHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Sistemas, usuarios y descuentos "
+
+    ''' <summary>Módulos por Sistema: the modules (M) of the systems (S) of condiciones, by system and module.</summary>
+    Public Function infModuloSistema(ByVal desSistemaDesde As String, ByVal desSistemaHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("ModuloSistema", "SELECT S.NUMSISTEMAS, RTRIM(S.DESSISTEMAS) AS DESSISTEMAS, M.CODMODULO, RTRIM(M.DESMODULO) AS DESMODULO " &
+            "FROM MODULOS M INNER JOIN SISTEMAS S ON S.CODSISTEMAS = M.CODSISTEMAS WHERE M.CODEMPRESA = @EMPRESA " & condiciones & " ORDER BY S.NUMSISTEMAS, M.CODMODULO",
+            "DESDESISTEMA", desSistemaDesde, "HASTASISTEMA", desSistemaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Permisos de Usuarios: what each user (U) may do (MODULOUSUARIO) in each module of the systems
+    ''' (S) of condiciones, 1 where it may.
+    ''' </summary>
+    Public Function infPermisosUsuario(ByVal desSistema As String, ByVal desUsuario As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("PermisosUsuario", "SELECT RTRIM(U.DESUSUARIO) AS DESUSUARIO, S.NUMSISTEMAS, RTRIM(S.DESSISTEMAS) AS DESSISTEMAS, RTRIM(M.DESMODULO) AS DESMODULO, " &
+            "ISNULL(MU.[SELECT], 0) AS CONSULTAR, ISNULL(MU.[INSERT], 0) AS INSERTAR, ISNULL(MU.[UPDATE], 0) AS MODIFICAR, ISNULL(MU.[DELETE], 0) AS ELIMINAR, " &
+            "ISNULL(MU.[PRINT], 0) AS IMPRIMIR, ISNULL(MU.ANULAR, 0) AS ANULAR FROM MODULOUSUARIO MU INNER JOIN USUARIO U ON U.CODUSUARIO = MU.CODUSUARIO " &
+            "INNER JOIN MODULOS M ON M.CODMODULO = MU.CODMODULO INNER JOIN SISTEMAS S ON S.CODSISTEMAS = M.CODSISTEMAS " &
+            "WHERE MU.CODEMPRESA = @EMPRESA " & condiciones & " ORDER BY U.DESUSUARIO, S.NUMSISTEMAS, M.DESMODULO",
+            "SISTEMA", desSistema, "USUARIO", desUsuario)
+    End Function
+
+    ''' <summary>
+    ''' Planilla Mensual de Descuentos: each day's sales (V, dates of condicionesVenta) with their
+    ''' gross amount, the discounts given and the net.
+    ''' </summary>
+    Public Function infPlanillaMensualDescuento(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicionesVenta As String) As DataSet
+        Return LlenarInforme("PlanillaMensualDescuento", "SELECT DIA, CONVERT(VARCHAR(10), DIA, 103) AS FECHA, COUNT(*) AS VENTAS, SUM(TOTAL + DESCUENTO) AS BRUTO, " &
+            "SUM(DESCUENTO) AS DESCUENTO, SUM(TOTAL) AS NETO FROM (SELECT CAST(V.FECHAVENTA AS DATE) AS DIA, ISNULL(V.TOTALVENTA, 0) AS TOTAL, " &
+            "ISNULL(V.TOTALDESCUENTO, 0) AS DESCUENTO FROM VENTAS V WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condicionesVenta & ") X " &
+            "GROUP BY DIA ORDER BY DIA", "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Documentos anulados y pendientes "
+
+    ''' <summary>
+    ''' Facturas Pendientes con Condición: the sales (V) of the branches (S), voucher types (TC),
+    ''' numbers, dates and payment conditions (CP) of condiciones that still owe (FACTURACOBRAR), by
+    ''' branch and the screen's order (", NUMVENTA", ", APELLIDO" or ", DESCOMPROBANTE").
+    ''' </summary>
+    Public Function infFacturasPendientesCondicion(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return LlenarInforme("FacturasPendientesCondicion", "SELECT * FROM (SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(V.NUMVENTA) AS NUMVENTA, " &
+            "CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, ISNULL(RTRIM(TC.DESCOMPROBANTE), '') AS DESCOMPROBANTE, ISNULL(RTRIM(CP.DESCONDICION), '') AS CONDICION, " &
+            "ISNULL(RTRIM(CL.APELLIDO), '') AS APELLIDO, ISNULL(RTRIM(CL.NOMBRE), '') AS NOMBRE, ISNULL(V.TOTALVENTA, 0) AS TOTAL, " &
+            "(SELECT SUM(FC.SALDOCUOTA) FROM FACTURACOBRAR FC WHERE FC.CODVENTA = V.CODVENTA) AS SALDO " &
+            "FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE " &
+            "LEFT JOIN CONDICIONPAGO CP ON CP.CODCONDICION = V.CODCONDICION LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones & ") X WHERE SALDO > 0" & Ordenado("NUMSUCURSAL", If(orden, "")),
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+    ''' <summary>
+    ''' Notas de Crédito Anuladas: the returns (TRA) of the branches (SD), voucher types (T) and
+    ''' numbers of condiciones that were voided (ESTADO 1, as Inutilización leaves them).
+    ''' </summary>
+    Public Function infNotaCreditoAnulado(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("NotaCreditoAnulado", "SELECT SD.NUMSUCURSAL, RTRIM(SD.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(T.DESCOMPROBANTE), '') AS DESCOMPROBANTE, " &
+            "RTRIM(TRA.NUMDEVOLUCION) AS NUMDEVOLUCION, CONVERT(VARCHAR(10), TRA.FECHADEVOLUCION, 103) AS FECHADEVOLUCION, " &
+            "RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, '')) AS CLIENTE FROM DEVOLUCION TRA INNER JOIN SUCURSAL SD ON SD.CODSUCURSAL = TRA.CODSUCURSAL " &
+            "LEFT JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = TRA.CODCOMPROBANTE LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = TRA.CODCLIENTE " &
+            "WHERE TRA.CODEMPRESA = @EMPRESA AND TRA.ESTADO = 1 " & condiciones & " ORDER BY SD.NUMSUCURSAL, TRA.NUMDEVOLUCION",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+#End Region
+
+#Region " Recepciones, clientes y vendedores "
+
+    ''' <summary>
+    ''' Control de Carga de Recepciones: the receptions (CR) of the branches (S), suppliers (P),
+    ''' voucher types (T), numbers and dates of condiciones, one row a line with its product and
+    ''' quantity.
+    ''' </summary>
+    Public Function infControlCargaRecepcion(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                             ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return LlenarInforme("ControlCargaRecepcion", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(T.DESCOMPROBANTE), '') AS DESCOMPROBANTE, " &
+            "RTRIM(CR.NUMRECEPCION) AS NUMRECEPCION, CONVERT(VARCHAR(10), CR.FECHARECEPCION, 103) AS FECHA, RTRIM(P.NUMPROVEEDOR) AS NUMPROVEEDOR, " &
+            "RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, '')) AS PROVEEDOR, ISNULL(RTRIM(C.NUMCOMPRA), '') AS NUMCOMPROBANTE, " &
+            "RTRIM(PR.CODIGOBARRA) AS CODIGO, RTRIM(PR.DESPRODUCTO) AS DESCRIPCION, D.CANTIDAD " &
+            "FROM COMPRASRECEPCION CR INNER JOIN COMPRASRECEPCIONDETALLE D ON D.CODRECEPCION = CR.CODRECEPCION INNER JOIN PRODUCTOS PR ON PR.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = CR.CODSUCURSAL LEFT JOIN PROVEEDOR P ON P.CODPROVEEDOR = CR.CODPROVEEDOR " &
+            "LEFT JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = CR.CODCOMPROBANTE LEFT JOIN COMPRAS C ON C.CODCOMPRA = D.CODCOMPRA " &
+            "WHERE CR.CODEMPRESA = @EMPRESA " & condiciones & Ordenado("S.NUMSUCURSAL, CR.FECHARECEPCION, NUMRECEPCION", orden),
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Compras por Cliente: what each customer (CLI) bought in the sales (V) of the branches (S) and
+    ''' dates of condiciones, one row a sale.
+    ''' </summary>
+    Public Function infCompraCliente(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                     ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return LlenarInforme("CompraCliente", "SELECT RTRIM(CLI.NUMCLIENTE) AS NUMCLIENTE, RTRIM(ISNULL(CLI.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CLI.NOMBRE, '')) AS CLIENTE, " &
+            "S.NUMSUCURSAL, RTRIM(V.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, ISNULL(V.TOTALVENTA, 0) AS TOTAL " &
+            "FROM VENTAS V INNER JOIN CLIENTES CLI ON CLI.CODCLIENTE = V.CODCLIENTE INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones & Ordenado("CLI.NUMCLIENTE, V.FECHAVENTA", orden),
+            "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' Acumulados por Vendedor: what each seller (VN) sold of the lines (L) and groups (R) in the
+    ''' sales (V) of the branches (S) and dates of condiciones, summed by seller, line and group.
+    ''' </summary>
+    Public Function infAcumuladosPorVendedor(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                             ByVal condiciones As String) As DataSet
+        Return LlenarInforme("AcumuladosPorVendedor", "SELECT RTRIM(VN.NUMVENDEDOR) AS NUMVENDEDOR, RTRIM(VN.DESVENDEDOR) AS DESVENDEDOR, ISNULL(RTRIM(L.DESLINEA), '') AS DESLINEA, " &
+            "ISNULL(RTRIM(R.DESRUBRO), '') AS DESRUBRO, SUM(D.CANTIDADVENTA) AS CANTIDAD, SUM(D.CANTIDADVENTA * D.PRECIOVENTABRUTO) AS IMPORTE " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN VENDEDOR VN ON VN.CODVENDEDOR = V.CODVENDEDOR INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones &
+            " GROUP BY VN.NUMVENDEDOR, VN.DESVENDEDOR, L.DESLINEA, R.DESRUBRO ORDER BY VN.NUMVENDEDOR, DESLINEA, DESRUBRO",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+#End Region
+
+#Region " Producción "
+
+    ''' <summary>
+    ''' Control de Carga de Órdenes de Producción: the orders (OP) of the branches (S), suppliers (P),
+    ''' voucher types (T), numbers and dates of condiciones, one row a line with its product.
+    ''' </summary>
+    Public Function infControlCargaOrdenProduccion(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                   ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return ControlCargaProduccion("ControlCargaOrdenProduccion", "OP.NUMEROOP", "OP.FECHAOP", "ORDENPRODUCCION OP INNER JOIN ORDENPRODUCCIONDETALLE D ON D.CODORDENPRODUCCION = OP.CODORDENPRODUCCION ",
+                                      desSucursalDesde, desSucursalHasta, fechaDesde, fechaHasta, condiciones, orden)
+    End Function
+
+    ''' <summary>Control de Carga de Ingreso de Productos Terminados: the entries (OP) of condiciones, one row a line with its product.</summary>
+    Public Function infControlCargaIngProdTerminado(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                    ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return ControlCargaProduccion("ControlCargaIngProdTerminado", "OP.NUMCOMPROBANTE", "OP.FECHACOMPROBANTE",
+                                      "PRODUCCIONINGRESOPRODUCTO OP INNER JOIN PRODUCCIONINGRESOPRODUCTODET D ON D.CODINGRESOPROTER = OP.CODINGRESOPROTER ",
+                                      desSucursalDesde, desSucursalHasta, fechaDesde, fechaHasta, condiciones, orden)
+    End Function
+
+    ''' <summary>The lines (D, with CODPRODUCTO and CANTIDAD) of the documents OP of desde, with their branch, supplier and voucher type.</summary>
+    Private Function ControlCargaProduccion(ByVal tabla As String, ByVal numero As String, ByVal fecha As String, ByVal desde As String, ByVal desSucursalDesde As String,
+                                            ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String,
+                                            ByVal orden As String) As DataSet
+        Return LlenarInforme(tabla, "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(T.DESCOMPROBANTE), '') AS DESCOMPROBANTE, RTRIM(" & numero & ") AS NUMERO, " &
+            "CONVERT(VARCHAR(10), " & fecha & ", 103) AS FECHA, ISNULL(RTRIM(P.NUMPROVEEDOR), '') AS NUMPROVEEDOR, RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, '')) AS PROVEEDOR, " &
+            "RTRIM(PR.CODIGOBARRA) AS CODIGO, RTRIM(PR.DESPRODUCTO) AS DESCRIPCION, D.CANTIDAD FROM " & desde &
+            "INNER JOIN PRODUCTOS PR ON PR.CODPRODUCTO = D.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = OP.CODSUCURSAL LEFT JOIN PROVEEDOR P ON P.CODPROVEEDOR = OP.CODPROVEEDOR " &
+            "LEFT JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = OP.CODCOMPROBANTE WHERE OP.CODEMPRESA = @EMPRESA " & condiciones &
+            Ordenado("S.NUMSUCURSAL, " & fecha & ", NUMERO", orden),
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Existencia por referencia "
+
+    ''' <summary>
+    ''' Existencia por Referencia: the products (P) of the references of condiciones with their colour,
+    ''' size and stock in every branch, kept by condicionExistencia (positive, negative or zero stock,
+    ''' in all branches or in one); condiciones ends with the screen's ORDER BY (CODIGOORIGINAL,
+    ''' DESPRODUCTO, DESCOLOR, DESTALLE) when it has one.
+    ''' </summary>
+    Public Function infExistenciaPorReferencia(ByVal referenciaDesde As String, ByVal referenciaHasta As String, ByVal condiciones As String, ByVal condicionExistencia As String) As DataSet
+        Dim orden As Integer = condiciones.IndexOf(" ORDER BY ", StringComparison.OrdinalIgnoreCase)
+        Dim filtro As String = If(orden < 0, condiciones, condiciones.Substring(0, orden))
+        Return LlenarInforme("ExistenciaPorReferencia", "SELECT RTRIM(P.CODIGOORIGINAL) AS CODIGOORIGINAL, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, " &
+            "ISNULL(RTRIM(CO.DESCOLOR), '') AS DESCOLOR, ISNULL(RTRIM(TA.DESTALLE), '') AS DESTALLE, " &
+            "ISNULL((SELECT SUM(PS.CANTIDAD) FROM PRODUCTOSUCURSAL PS WHERE PS.CODPRODUCTO = P.CODPRODUCTO), 0) AS EXISTENCIA FROM PRODUCTOS P " &
+            "LEFT JOIN COLOR CO ON CO.NUMCOLOR = P.NUMCOLOR AND CO.CODEMPRESA = P.COL_CODEMPRESA LEFT JOIN TALLE TA ON TA.NUMTALLE = P.NUMTALLE AND TA.CODEMPRESA = P.TAL_CODEMPRESA " &
+            "WHERE P.CODEMPRESA = @EMPRESA " & filtro & condicionExistencia & If(orden < 0, " ORDER BY CODIGOORIGINAL", condiciones.Substring(orden)),
+            "DESDEREFERENCIA", referenciaDesde, "HASTAREFERENCIA", referenciaHasta)
+    End Function
+
+#End Region
+
+#Region " Cheques de caja "
+
+    ''' <summary>
+    ''' Cheques Especiales: the cheques that the registers (C) of condicionesIngreso received with
+    ''' their income (I) and those that they paid out (E, CAJAEGRESOS with a cheque number) in
+    ''' condicionesEgreso, by register and date.
+    ''' </summary>
+    Public Function infRangoPlanillaCaja(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condicionesIngreso As String, ByVal condicionesEgreso As String) As DataSet
+        Return LlenarInforme("PlanillaCaja", "SELECT * FROM (SELECT 'RECIBIDO' AS TIPO, RTRIM(C.NUMEROCAJA) AS NUMEROCAJA, I.FECINGRESO AS FECHAORDEN, " &
+            "CONVERT(VARCHAR(10), I.FECINGRESO, 103) AS FECHA, RTRIM(CH.NUMCHEQUE) AS NUMCHEQUE, ISNULL(RTRIM(B.DESBANCO), '') AS BANCO, " &
+            "ISNULL(RTRIM(CH.LIBRADOR), '') AS LIBRADOR, ISNULL(CH.IMPORTE, 0) AS IMPORTE FROM CAJACHEQUESRECIBIDOS CH INNER JOIN CAJAINGRESOS I ON I.CODINGRESO = CH.CODINGRESO " &
+            "INNER JOIN CAJA C ON C.NUMCAJA = I.NUMCAJA LEFT JOIN BANCO B ON B.CODBANCO = CH.CODBANCO WHERE C.CODEMPRESA = @EMPRESA " & condicionesIngreso & " UNION ALL " &
+            "SELECT 'EMITIDO', RTRIM(C.NUMEROCAJA), E.FECHAMOVIMIENTO, CONVERT(VARCHAR(10), E.FECHAMOVIMIENTO, 103), RTRIM(E.NUMCHEQUE), '', ISNULL(RTRIM(E.OBSERVACION), ''), " &
+            "ISNULL(E.IMPORTE, 0) FROM CAJAEGRESOS E INNER JOIN CAJA C ON C.NUMCAJA = E.NUMCAJA " &
+            "WHERE C.CODEMPRESA = @EMPRESA AND ISNULL(E.NUMCHEQUE, '') <> '' " & condicionesEgreso & ") X ORDER BY NUMEROCAJA, FECHAORDEN, TIPO",
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Resumen por sucursal "
+
+    ''' <summary>
+    ''' Resumen por Sucursal: for each branch (S) and day, what its registers (C) took in (CI, of
+    ''' condiciones) and the sales they collected (V, of condicionVenta).
+    ''' </summary>
+    Public Function infRangoDiarioCaja(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal condiciones As String, ByVal condicionVenta As String) As DataSet
+        Return LlenarInforme("DiarioCaja", "SELECT NUMSUCURSAL, DESSUCURSAL, DIA, CONVERT(VARCHAR(10), DIA, 103) AS FECHA, SUM(COBRADO) AS COBRADO, SUM(VENDIDO) AS VENDIDO FROM (" &
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, CAST(CI.FECINGRESO AS DATE) AS DIA, ISNULL(CI.IMPORTE, 0) AS COBRADO, 0 AS VENDIDO " &
+            "FROM CAJAINGRESOS CI INNER JOIN CAJA C ON C.NUMCAJA = CI.NUMCAJA INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
+            "WHERE CI.CODEMPRESA = @EMPRESA " & condiciones & " UNION ALL " &
+            "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL), CAST(V.FECHAVENTA AS DATE), 0, ISNULL(V.TOTALVENTA, 0) FROM VENTAS V " &
+            "INNER JOIN CAJAFACTURASCOBRADAS CF ON CF.CODVENTA = V.CODVENTA INNER JOIN CAJAINGRESOS CI ON CI.CODINGRESO = CF.CODINGRESO " &
+            "INNER JOIN CAJA C ON C.NUMCAJA = CI.NUMCAJA INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condicionVenta & ") X GROUP BY NUMSUCURSAL, DESSUCURSAL, DIA ORDER BY NUMSUCURSAL, DIA",
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Costo de compras por producto "
+
+    ''' <summary>
+    ''' Compras por Costo de Producto: for each product bought in the purchases (C) of the dates and
+    ''' branches (S) of condiciones, the quantity, the lowest, highest and average unit cost and the
+    ''' total.
+    ''' </summary>
+    Public Function infRangoCompraCostoProducto(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                ByVal condiciones As String) As DataSet
+        Return LlenarInforme("CompraCostoProducto", "SELECT RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION, SUM(D.CANTIDADCOMPRA) AS CANTIDAD, " &
+            "MIN(D.COSTOUNITARIO) AS COSTOMINIMO, MAX(D.COSTOUNITARIO) AS COSTOMAXIMO, " &
+            "CASE WHEN SUM(D.CANTIDADCOMPRA) = 0 THEN 0 ELSE SUM(D.CANTIDADCOMPRA * D.COSTOUNITARIO) / SUM(D.CANTIDADCOMPRA) END AS COSTOPROMEDIO, " &
+            "SUM(D.CANTIDADCOMPRA * D.COSTOUNITARIO) AS TOTAL FROM COMPRAS C INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
+            "WHERE C.CODEMPRESA = @EMPRESA " & condiciones & " GROUP BY P.CODIGOBARRA, P.DESPRODUCTO ORDER BY CODIGO",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Comisión por fecha "
+
+    ''' <summary>
+    ''' Comisión de Vendedores Detallada por Fecha: for each seller (VE) and day, what it sold (V, of
+    ''' condiciones) less its returns (D, of condicionesDevolucion), and its commission at its
+    ''' percentage (VENDEDOR.PORCOMISION).
+    ''' </summary>
+    Public Function infComisionFecha(ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                     ByVal condiciones As String, ByVal condicionesDevolucion As String) As DataSet
+        Return LlenarInforme("ComisionFecha", "SELECT NUMVENDEDOR, DESVENDEDOR, DIA, CONVERT(VARCHAR(10), DIA, 103) AS FECHA, SUM(VENDIDO) AS VENDIDO, SUM(DEVUELTO) AS DEVUELTO, " &
+            "SUM(VENDIDO) - SUM(DEVUELTO) AS NETO, PORCOMISION, ROUND((SUM(VENDIDO) - SUM(DEVUELTO)) * PORCOMISION / 100, 0) AS COMISION FROM (" &
+            "SELECT VE.NUMVENDEDOR, RTRIM(VE.DESVENDEDOR) AS DESVENDEDOR, ISNULL(VE.PORCOMISION, 0) AS PORCOMISION, CAST(V.FECHAVENTA AS DATE) AS DIA, " &
+            "ISNULL(V.TOTALVENTA, 0) AS VENDIDO, 0 AS DEVUELTO FROM VENTAS V INNER JOIN VENDEDOR VE ON VE.CODVENDEDOR = V.CODVENDEDOR " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones & " UNION ALL " &
+            "SELECT VE.NUMVENDEDOR, RTRIM(VE.DESVENDEDOR), ISNULL(VE.PORCOMISION, 0), CAST(D.FECHADEVOLUCION AS DATE), 0, " &
+            "ISNULL((SELECT SUM(DD.CANTIDADDEVUELTA * DD.PRECIONETO) FROM DEVOLUCIONDETALLE DD WHERE DD.CODDEVOLUCION = D.CODDEVOLUCION), 0) " &
+            "FROM DEVOLUCION D INNER JOIN VENDEDOR VE ON VE.CODVENDEDOR = D.CODVENDEDOR WHERE D.CODEMPRESA = @EMPRESA " & condicionesDevolucion &
+            ") X GROUP BY NUMVENDEDOR, DESVENDEDOR, PORCOMISION, DIA ORDER BY NUMVENDEDOR, DIA",
+            "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
