@@ -932,5 +932,85 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Promociones y máquinas "
+
+    ''' <summary>
+    ''' Promociones: the promotions (P) of the branches (S), products (PP: NUMPRODUCTO is the
+    ''' product's code) and dates and state of condicion, with their list, discount and limit.
+    ''' </summary>
+    Public Function infRangoPromociones(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                        ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal moneda As Integer, ByVal condicion As String, ByVal tipo As Integer) As DataSet
+        Return LlenarInforme("Promociones", "SELECT RTRIM(P.NUMPROMOCION) AS NUMPROMOCION, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
+            "PP.NUMPRODUCTO, PP.DESPRODUCTO, ISNULL(RTRIM(LP.DESLISTA), '') AS DESLISTA, CONVERT(VARCHAR(10), P.FECHA_INICIO, 103) AS FECHAINICIO, " &
+            "CONVERT(VARCHAR(10), P.FECHA_FIN, 103) AS FECHAFIN, ISNULL(P.PORCEN_DESC, 0) AS PORCENTAJE, ISNULL(P.CANTIDAD, 0) AS CANTIDAD, ISNULL(P.TOTAL_LIM_DESC, 0) AS LIMITE, " &
+            "ISNULL(P.UTILIZADO_DESC, 0) AS UTILIZADO, ISNULL(P.SALDO_DESC, 0) AS SALDO, CASE ISNULL(P.ESTADO, 0) WHEN 0 THEN 'ACTIVO' ELSE 'INACTIVO' END AS ESTADO " &
+            "FROM PROMOCION P INNER JOIN (SELECT CODPRODUCTO, RTRIM(CODIGOBARRA) AS NUMPRODUCTO, RTRIM(DESPRODUCTO) AS DESPRODUCTO FROM PRODUCTOS) PP ON PP.CODPRODUCTO = P.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = P.CODSUCURSAL LEFT JOIN TIPOLISTA LP ON LP.CODLISTA = P.CODLISTA " &
+            "WHERE P.CODEMPRESA = @EMPRESA " & condicion & " ORDER BY NUMSUCURSAL, NUMPROMOCION",
+            "TIPO", tipo, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDEPRODUCTO", desProductoDesde, "HASTAPRODUCTO", desProductoHasta,
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>Máquinas, cantidades: what the machines of each customer served (MAQUINACONSUMO) in the sales of the dates, by customer and machine.</summary>
+    Public Function infRangoMaquinasCant(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                         ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                         ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                         ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                         ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return ConsumoMaquinas("MaquinasCant", "CL.NUMCLIENTE, CL.APELLIDO, CL.NOMBRE, M.NUMMAQUINA, M.DESMAQUINA", "RTRIM(CL.NUMCLIENTE) AS NUMCLIENTE, " &
+            "ISNULL(RTRIM(CL.APELLIDO), '') + ' ' + ISNULL(RTRIM(CL.NOMBRE), '') AS DESCLIENTE, RTRIM(M.NUMMAQUINA) AS NUMMAQUINA, RTRIM(M.DESMAQUINA) AS DESMAQUINA",
+            "NUMCLIENTE, NUMMAQUINA", condicion, fechaDesde, fechaHasta, tipo, desClienteDesde, desClienteHasta, desVendedorDesde, desVendedorHasta)
+    End Function
+
+    ''' <summary>Máquinas, totales: the same, one row a machine.</summary>
+    Public Function infRangoMaquinasCantTotal(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                              ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                              ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                              ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                              ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return ConsumoMaquinas("MaquinasCantTotal", "M.NUMMAQUINA, M.DESMAQUINA", "RTRIM(M.NUMMAQUINA) AS NUMMAQUINA, RTRIM(M.DESMAQUINA) AS DESMAQUINA", "NUMMAQUINA",
+                               condicion, fechaDesde, fechaHasta, tipo, desClienteDesde, desClienteHasta, desVendedorDesde, desVendedorHasta)
+    End Function
+
+    ''' <summary>
+    ''' The sums of each kind of cup that the machines (M) served in the sales (V) of the dates, by
+    ''' the columns of grupo (shown as columnas), for the customers (CL, city C, seller VE) of condicion.
+    ''' </summary>
+    Private Function ConsumoMaquinas(ByVal tabla As String, ByVal grupo As String, ByVal columnas As String, ByVal orden As String, ByVal condicion As String,
+                                     ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal tipo As Integer, ByVal desClienteDesde As String, ByVal desClienteHasta As String,
+                                     ByVal desVendedorDesde As String, ByVal desVendedorHasta As String) As DataSet
+        Return LlenarInforme(tabla, "SELECT " & columnas & ", SUM(ISNULL(MCO.CORTO, 0)) AS CORTO, SUM(ISNULL(MCO.LARGO, 0)) AS LARGO, SUM(ISNULL(MCO.CORTADO, 0)) AS CORTADO, " &
+            "SUM(ISNULL(MCO.CLECHE, 0)) AS CLECHE, SUM(ISNULL(MCO.CAPU, 0)) AS CAPU, SUM(ISNULL(MCO.CHOCO, 0)) AS CHOCO, SUM(ISNULL(MCO.SOLA, 0)) AS SOLA, " &
+            "SUM(ISNULL(MCO.COCIDO, 0)) AS COCIDO FROM MAQUINACONSUMO MCO INNER JOIN VENTAS V ON V.CODVENTA = MCO.CODVENTA " &
+            "INNER JOIN MAQUINA M ON M.CODMAQUINA = MCO.CODMAQUINA INNER JOIN CLIENTES CL ON CL.CODCLIENTE = MCO.CODCLIENTE " &
+            "LEFT JOIN CIUDAD C ON C.CODCIUDAD = CL.CODCIUDAD LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = CL.CODVENDEDOR " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 AND (@DESDE IS NULL OR V.FECHAVENTA >= @DESDE) " &
+            "AND (@HASTA IS NULL OR V.FECHAVENTA < DATEADD(DAY, 1, @HASTA)) " & condicion & " GROUP BY " & grupo & " ORDER BY " & orden,
+            "@DESDE", Fecha(fechaDesde), "@HASTA", Fecha(fechaHasta), "TIPO", tipo, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta,
+            "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+    ''' <summary>
+    ''' Máquinas por Cliente: the machines that each customer (CL, city CU, seller V) of condicion
+    ''' holds (MC), those with a sale in the dates of condicionFecha.
+    ''' </summary>
+    Public Function infRangoMaquinasClientes(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                             ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                             ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                             ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                             ByVal moneda As Integer, ByVal condicion As String, ByVal condicionFecha As String, ByVal orden As String, ByVal decimales As Integer,
+                                             ByVal tipo As Integer) As DataSet
+        Return LlenarInforme("MaquinasClientes", "SELECT RTRIM(CL.NUMCLIENTE) AS NUMCLIENTE, ISNULL(RTRIM(CL.APELLIDO), '') + ' ' + ISNULL(RTRIM(CL.NOMBRE), '') AS DESCLIENTE, " &
+            "ISNULL(RTRIM(CU.DESCIUDAD), '') AS DESCIUDAD, ISNULL(RTRIM(V.DESVENDEDOR), '') AS DESVENDEDOR, RTRIM(MC.NUMMAQUINA) AS NUMMAQUINA, " &
+            "ISNULL(RTRIM(M.DESMAQUINA), '') AS DESMAQUINA, ISNULL(RTRIM(MC.OBSERVACION), '') AS OBSERVACION FROM MAQUINACLIENTE MC " &
+            "INNER JOIN CLIENTES CL ON CL.CODCLIENTE = MC.CODCLIENTE LEFT JOIN MAQUINA M ON M.CODMAQUINA = MC.CODMAQUINA " &
+            "LEFT JOIN CIUDAD CU ON CU.CODCIUDAD = CL.CODCIUDAD LEFT JOIN VENDEDOR V ON V.CODVENDEDOR = CL.CODVENDEDOR " &
+            "WHERE CL.CODEMPRESA = @EMPRESA " & condicion & condicionFecha & " ORDER BY NUMCLIENTE, NUMMAQUINA",
+            "TIPO", tipo, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta,
+            "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
