@@ -1012,5 +1012,44 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Remisiones anuladas "
+
+    ''' <summary>
+    ''' Remisiones Anuladas: the customers' remissions (R, REMISIONCLIENTE) voided (ESTADO 1, as
+    ''' Devolucion's annulment leaves them) of the branches (S), sellers (VE), numbers, voucher types
+    ''' (TC) and dates of condiciones, with their total in the report's currency.
+    ''' </summary>
+    Public Function InfRemisionesAnuladas(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal sucursalDesde As String, ByVal sucursalHasta As String,
+                                          ByVal numeroDesde As String, ByVal numeroHasta As String, ByVal desMoneda As String, ByVal comprobanteDesde As String,
+                                          ByVal comprobanteHasta As String, ByVal cotizacion As String, ByVal moneda As Long, ByVal desSucursalDesde As String,
+                                          ByVal desSucursalHasta As String, ByVal desComprobanteDesde As String, ByVal desComprobanteHasta As String, ByVal decimales As Integer,
+                                          ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("RemisionesAnuladas", "SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(TC.DESCOMPROBANTE), '') AS DESCOMPROBANTE, " &
+            "RTRIM(R.NUMREMISIONCLIENTE) AS NUMERO, CONVERT(VARCHAR(10), R.FECHADEVOLUCION, 103) AS FECHA, " &
+            "LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, ISNULL(RTRIM(VE.DESVENDEDOR), '') AS DESVENDEDOR, " &
+            EnMoneda("ISNULL(R.TOTALDEVOLUCION, 0)", "R") & " AS TOTAL, ISNULL(RTRIM(R.OBSERVACION), '') AS OBSERVACION " &
+            "FROM REMISIONCLIENTE R INNER JOIN SUCURSAL S ON S.CODSUCURSAL = R.CODSUCURSAL LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = R.CODCOMPROBANTE " &
+            "LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = R.CODVENDEDOR LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = R.CODCLIENTE " &
+            "WHERE R.CODEMPRESA = @EMPRESA AND R.ESTADO = 1 " & condiciones & " ORDER BY NUMSUCURSAL, R.FECHADEVOLUCION, NUMERO",
+            ConMoneda(moneda, cotizacion, decimales, "MONEDA", desMoneda, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde,
+                      "HASTASUCURSAL", desSucursalHasta, "DESDENUMERO", numeroDesde, "HASTANUMERO", numeroHasta, "DESDECOMPROBANTE", desComprobanteDesde,
+                      "HASTACOMPROBANTE", desComprobanteHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta))
+    End Function
+
+    ''' <summary>
+    ''' Remisiones Anuladas (RangoRemisionAnulado): the delivery notes (VE, REMISION) voided (ESTADO
+    ''' 1) of the branches (SD), voucher types (T), numbers and dates of condiciones.
+    ''' </summary>
+    Public Function infRemisionAnulado(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("RemisionAnulado", "SELECT SD.NUMSUCURSAL, RTRIM(SD.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(T.DESCOMPROBANTE), '') AS DESCOMPROBANTE, " &
+            "RTRIM(VE.NUMREMISION) AS NUMREMISION, CONVERT(VARCHAR(10), VE.FECHAENTREGA, 103) AS FECHAENTREGA, " &
+            "RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, '')) AS CLIENTE FROM REMISION VE INNER JOIN SUCURSAL SD ON SD.CODSUCURSAL = VE.CODSUCURSAL " &
+            "LEFT JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = VE.CODCOMPROBANTE LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = VE.CODCLIENTE " &
+            "WHERE VE.CODEMPRESA = @EMPRESA AND VE.ESTADO = 1 " & condiciones & " ORDER BY SD.NUMSUCURSAL, VE.NUMREMISION",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
