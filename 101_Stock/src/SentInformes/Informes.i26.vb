@@ -1051,5 +1051,54 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Estadístico de ventas consolidado con stock "
+
+    ''' <summary>
+    ''' Estadístico de Ventas Consolidado con Stock: for each product (P, family F, line L, rubro R)
+    ''' sold in the sales (V) of the branches (S) and dates of condiciones, the quantity and amount
+    ''' sold and its stock in all branches now.
+    ''' </summary>
+    Public Function infEstadisticoVentaConsolidadoStock(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                        ByVal condiciones As String) As DataSet
+        Return LlenarInforme("EstadisticoVentaConsolidadoStock", "SELECT RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, " &
+            "ISNULL(RTRIM(F.DESFAMILIA), '') AS DESFAMILIA, ISNULL(RTRIM(L.DESLINEA), '') AS DESLINEA, ISNULL(RTRIM(R.DESRUBRO), '') AS DESRUBRO, " &
+            "SUM(ISNULL(D.CANTIDADVENTA, 0)) AS CANTIDAD, SUM(ISNULL(D.CANTIDADVENTA, 0) * ISNULL(D.PRECIOVENTANETO, 0)) AS IMPORTE, " &
+            "ISNULL((SELECT SUM(PS.CANTIDAD) FROM PRODUCTOSUCURSAL PS WHERE PS.CODPRODUCTO = P.CODPRODUCTO), 0) AS EXISTENCIA " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA " &
+            "LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones &
+            " GROUP BY P.CODPRODUCTO, P.CODIGOBARRA, P.DESPRODUCTO, F.DESFAMILIA, L.DESLINEA, R.DESRUBRO ORDER BY DESFAMILIA, DESLINEA, DESRUBRO, CODIGOBARRA",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Entrega de mercaderías "
+
+    ''' <summary>
+    ''' Entrega de Mercaderías: each product (P, line L, rubro R) of the sales (V) of the branches
+    ''' (S), sellers (VN), customers (C, segment RP), voucher types (TC), numbers and dates of
+    ''' condiciones, with what was sold, what its deliveries (VENTASENTREGA) took and what is left.
+    ''' </summary>
+    Public Function infEntregaMercaderia(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                         ByVal condiciones As String, ByVal tipoVenta As String) As DataSet
+        Return LlenarInforme("EntregaMercaderia", "SELECT NUMSUCURSAL, DESSUCURSAL, NUMVENTA, FECHAVENTA, CLIENTE, CODIGOBARRA, DESPRODUCTO, VENDIDO, ENTREGADO, VENDIDO - ENTREGADO AS PENDIENTE FROM (" &
+            "SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(V.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, " &
+            "V.FECHAVENTA AS FECHAORDEN, LTRIM(RTRIM(ISNULL(C.APELLIDO, '')) + ' ' + RTRIM(ISNULL(C.NOMBRE, ''))) AS CLIENTE, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, " &
+            "RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, SUM(ISNULL(D.CANTIDADVENTA, 0)) AS VENDIDO, ISNULL((SELECT SUM(E.CANTIDAD) FROM VENTASENTREGA E " &
+            "WHERE E.CODVENTA = V.CODVENTA AND E.CODPRODUCTO = P.CODPRODUCTO), 0) AS ENTREGADO FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE LEFT JOIN CLIENTES C ON C.CODCLIENTE = V.CODCLIENTE " &
+            "LEFT JOIN RUBROCLIENTE RP ON RP.CODRUBROCLIENTE = C.CODRUBROCLIENTE LEFT JOIN VENDEDOR VN ON VN.CODVENDEDOR = V.CODVENDEDOR " &
+            "LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones &
+            " GROUP BY S.NUMSUCURSAL, S.DESSUCURSAL, V.CODVENTA, V.NUMVENTA, V.FECHAVENTA, C.APELLIDO, C.NOMBRE, P.CODPRODUCTO, P.CODIGOBARRA, P.DESPRODUCTO" &
+            ") X ORDER BY NUMSUCURSAL, FECHAORDEN, NUMVENTA, CODIGOBARRA",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "TIPOVENTA", tipoVenta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
