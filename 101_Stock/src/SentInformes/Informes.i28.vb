@@ -30,9 +30,52 @@ Partial Public Class Informes
     ''' </summary>
     Public Sub ImprimirBoletaVenta(ByVal impresora As String, ByVal codVenta As Long, ByVal codSucursal As Long, ByVal cobrador As String, ByVal canDecimales As Integer,
                                    ByVal codEmpresa As Long, ByVal vuelto As String, ByVal puerto As String, ByVal nroTimbrado As String, ByVal fechaValidez As String,
-                                   ByVal ipMaquina As String, ByVal tipo As String, ByVal texto As String)
+                                   ByVal ipMaquina As String, Optional ByVal tipo As String = "", Optional ByVal texto As String = "")
         ImprimirTicket_NUEVO(impresora, codVenta, codSucursal, cobrador, canDecimales, codEmpresa, vuelto, "", puerto, nroTimbrado, fechaValidez, texto:=texto)
     End Sub
+
+    ''' <summary>
+    ''' The sale's invoice (impfacturaultimo350): ImpfacturaautoimpresorDE's layout for the company and
+    ''' branch of the sale, with the customer's machine that the screen hands in (its customer code,
+    ''' description, serial, barcode and feature) in the header's MAQCLIENTE, MAQDESCRIPCION, MAQSERIE,
+    ''' MAQCODBARRA and CARACTERISTICA.
+    ''' </summary>
+    Public Function Impfactura(ByVal esquema As String, ByVal codVenta As Long, ByVal canDecimales As Integer, ByVal codEmpresa As Long, ByVal codClienteMaq As String,
+                               ByVal descMaq As String, ByVal serieMaq As String, ByVal codBarraMaq As String, ByVal caracteristica As String) As DataSet
+        Dim codSucursal As Long = CLng(Val(Escalar("SELECT CODSUCURSAL FROM VENTAS WHERE CODVENTA = @CODIGO", codVenta)))
+        Dim desSucursal As String = Escalar("SELECT RTRIM(DESSUCURSAL) FROM SUCURSAL WHERE CODSUCURSAL = @CODIGO", codSucursal)
+        Dim ds As DataSet = ImpfacturaautoimpresorDE(esquema, codEmpresa, Empresa(codEmpresa), codSucursal, desSucursal, codVenta, canDecimales)
+        Dim cabecera As DataTable = ds.Tables("Cabecera")
+        Dim maquina() As String = {codClienteMaq, descMaq, serieMaq, codBarraMaq, caracteristica}
+        Dim columnas() As String = {"MAQCLIENTE", "MAQDESCRIPCION", "MAQSERIE", "MAQCODBARRA", "CARACTERISTICA"}
+        For i As Integer = 0 To columnas.Length - 1
+            If Not cabecera.Columns.Contains(columnas(i)) Then cabecera.Columns.Add(columnas(i), GetType(String))
+            For Each fila As DataRow In cabecera.Rows
+                fila(columnas(i)) = If(maquina(i), "")
+            Next
+        Next
+        Return ds
+    End Function
+
+    ''' <summary>The internal accounting invoice of the sale (impFacturaElectronicaContabilidad), as ImpfacturaautoimpresorDE lays out the sale.</summary>
+    Public Function ImpFacturaElectronicaContabilidad(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long,
+                                                      ByVal desSucursal As String, ByVal codVenta As Long, ByVal canDecimales As Integer,
+                                                      ByVal timbrado As String, ByVal habilitacion As String, ByVal finVigencia As String, ByVal copia As String,
+                                                      ByVal vendedor As String) As DataSet
+        Return ImpfacturaautoimpresorDE(esquema, codEmpresa, desEmpresa, codSucursal, desSucursal, codVenta, canDecimales, timbrado, habilitacion, finVigencia, copia, vendedor)
+    End Function
+
+    ''' <summary>
+    ''' The sale's exchange ticket (impNotaDeCambio): the invoice's header (ImpFactura2) and its lines
+    ''' without prices: barcode and description (Campo1-2) and quantity (Numero1).
+    ''' </summary>
+    Public Function ImpNotaCambio(ByVal esquema As String, ByVal codVenta As Long, ByVal codEmpresa As Long) As DataSet
+        Dim ds As DataSet = ImpFactura2(codVenta, 0, "", True, 0)
+        For Each columna As String In {"Numero2", "Numero3", "Numero4"}
+            ds.Tables("Detalle").Columns.Remove(columna)
+        Next
+        Return ds
+    End Function
 
     ''' <summary>
     ''' Ventas por Local: the quantity and amount sold of each product (porCodigoMadre: of each

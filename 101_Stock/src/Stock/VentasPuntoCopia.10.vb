@@ -192,7 +192,7 @@ Partial Public Class VentasPuntoCopia
         If f.DialogResult = Windows.Forms.DialogResult.OK Then
             Dim oParam As parametros
             oParam = f.ResultadoBusqueda()
-            campo_clave_tablas1 = oParam.CodBuscar()
+            campo_clave_tablas1 = oParam.CodBuscar
         End If
         f.Dispose()
     End Sub
@@ -250,7 +250,7 @@ Partial Public Class VentasPuntoCopia
         If f.DialogResult = Windows.Forms.DialogResult.OK Then
             Dim oParam As parametros
             oParam = f.ResultadoBusqueda()
-            campo_clave_tablas = oParam.CodBuscar()
+            campo_clave_tablas = oParam.CodBuscar
         End If
         f.Dispose()
     End Sub

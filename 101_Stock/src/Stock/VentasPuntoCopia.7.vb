@@ -91,7 +91,7 @@ Partial Public Class VentasPuntoCopia
             TextBox12.DataBindings.Add(New System.Windows.Forms.Binding("Text", dsCodIva, "Table.CODIVA"))
             ' This relies on the binding above having already filled TextBox12.Text; swapping the
             ' two lines would look up the wrong code.
-            dsCodIvaRec = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text), EmpCodigo)
+            dsCodIvaRec = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New System.Windows.Forms.Binding("Text", dsCodIvaRec, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New System.Windows.Forms.Binding("Text", dsCodIvaRec, "Table.COHEFICIENTE"))
             ' The values the bindings copied in stay in Text after Clear, so these boxes no longer

@@ -22,8 +22,8 @@ Namespace stock
     Partial Public Class VentasPuntoCopia
         Inherits System.Windows.Forms.Form
 
-        Private sentFuncion As Funcion.Funcion
-        Private sentfuncion2 As Funcion.Cadenas
+        Private sentFuncion As New Funcion.Funcion
+        Private sentfuncion2 As New Funcion.Cadenas
 
 
         ''' <summary>
@@ -33,17 +33,17 @@ Namespace stock
         ''' through Global. The same applies to sentIva, SentSaldoCliente, sentautorizacion,
         ''' sentdetpc, SentCierreCaja, sentinformes and SentAuditoria.
         ''' </summary>
-        Private sentVentasPunto As SentVentasPunto.VentasPunto
-        Private sentIva As SentIva.Iva
-        Private SentSaldoCliente As SentSaldoCliente.SaldoCliente
-        Private sentautorizacion As SentAutorizacion.Autorizacion
-        Private sentdetpc As SentDetallePc.DetPc
-        Private SentCierreCaja As SentCierreCaja.CierreCaja
-        Private sentinformes As SentInformes.Informes
-        Private sentCliente As SentClientes.Clientes
-        Private sentAPIShopping As APIShopping.APIShopping
+        Private sentVentasPunto As New SentVentasPunto.VentasPunto
+        Private sentIva As New SentIva.Iva
+        Private SentSaldoCliente As New SentSaldoCliente.SaldoCliente
+        Private sentautorizacion As New SentAutorizacion.Autorizacion
+        Private sentdetpc As New SentDetallePc.DetPc
+        Private SentCierreCaja As New SentCierreCaja.CierreCaja
+        Private sentinformes As New SentInformes.Informes
+        Private sentCliente As New SentClientes.Clientes
+        Private sentAPIShopping As New APIShopping.APIShopping
 
-        Private SentAuditoria As SentAuditoria.Auditoria
+        Private SentAuditoria As New SentAuditoria.Auditoria
         Private Libera As Long
 
         ''' <summary>
@@ -54,10 +54,10 @@ Namespace stock
         Private myDataSet As Object
         Private myDataSet2 As Object
 
-        Private detVentasPunto As DataTable
-        Private detCobranza As DataTable
-        Private detPrecio As DataTable
-        Private detRemision As DataTable
+        Private detVentasPunto As New DataTable("detVentasPunto")
+        Private detCobranza As New DataTable("detCobranza")
+        Private detPrecio As New DataTable
+        Private detRemision As New DataTable("detRemision")
 
         Private campo_clave_tablas1 As String
 
@@ -84,8 +84,8 @@ Namespace stock
 
 
         'esta dataset sera utilizado para recorrer los productos de la Remision para el detalle de Pago
-        Private dsRecorrer As DataSet
-        Private dsMoverVentasPunto As DataSet
+        Private dsRecorrer As New DataSet
+        Private dsMoverVentasPunto As New DataSet
         Private TablesAlreadyAdded As Boolean
 
         'Utilizados para PopUp de Clientes
@@ -132,7 +132,7 @@ Namespace stock
         Private madretabla As String
         'cargue madre
 
-        Private detVentasPunto2 As DataTable
+        Private detVentasPunto2 As New DataTable
 
         Private ultimafila As Integer
         Private m As Integer
@@ -147,7 +147,7 @@ Namespace stock
         ''' must be attached with AddHandler and detached with RemoveHandler when the instance is
         ''' replaced.
         ''' </summary>
-        Private txtPrecio As TxtMoneda.TxtMoneda
+        Private txtPrecio As New TxtMoneda.TxtMoneda
 
         'UTILIZADO EN PRECIO
         Private tipoprecio As Integer
@@ -168,7 +168,7 @@ Namespace stock
 
         'para auditoria
         Private UsuarioVenta As Long
-        Private estadotxt As TextBox
+        Private estadotxt As New TextBox
 
 
         Private nombrereport As String
@@ -216,11 +216,11 @@ Namespace stock
         ''' <summary>
         ''' Same rule as txtPrecio: these five have no WithEvents, so their events need AddHandler.
         ''' </summary>
-        Private cotizacion As TxtMoneda.TxtMoneda
-        Private cotizacion1 As TxtMoneda.TxtMoneda
-        Private cotizacion2 As TxtMoneda.TxtMoneda
-        Private importeFactura As TxtMoneda.TxtMoneda
-        Private importeFormaCobro As TxtMoneda.TxtMoneda
+        Private cotizacion As New TxtMoneda.TxtMoneda
+        Private cotizacion1 As New TxtMoneda.TxtMoneda
+        Private cotizacion2 As New TxtMoneda.TxtMoneda
+        Private importeFactura As New TxtMoneda.TxtMoneda
+        Private importeFormaCobro As New TxtMoneda.TxtMoneda
 
         Private importeIngresado As Decimal
         Private importeTotal As Decimal
