@@ -415,6 +415,10 @@ Module Principal
                 If selectNodes.Attributes.GetNamedItem("key").Value = "IpMaquina3" Then IpMaquina3 = selectNodes.Attributes.GetNamedItem("value").Value
                 If selectNodes.Attributes.GetNamedItem("key").Value = "IpMaquina2" Then IpMaquina2 = selectNodes.Attributes.GetNamedItem("value").Value
                 If selectNodes.Attributes.GetNamedItem("key").Value = "ImpresoraRemota" Then nombreImpresoraRemota = selectNodes.Attributes.GetNamedItem("value").Value
+                If selectNodes.Attributes.GetNamedItem("key").Value = "codSucursalMinorista" Then codSucursalMinorista = selectNodes.Attributes.GetNamedItem("value").Value
+                If selectNodes.Attributes.GetNamedItem("key").Value = "SucDescuento" Then SucDescuento = selectNodes.Attributes.GetNamedItem("value").Value
+                If selectNodes.Attributes.GetNamedItem("key").Value = "TipoCliDescuento" Then TipoCliDescuento = selectNodes.Attributes.GetNamedItem("value").Value
+                If selectNodes.Attributes.GetNamedItem("key").Value = "LimiteDescuento" Then LimiteDescuento = selectNodes.Attributes.GetNamedItem("value").Value
             End If
         Next
 

@@ -135,7 +135,7 @@ Partial Public Class VentasMinoristas2
         Dim PesoTotal As Decimal
         ' The total weight is unit weight times quantity, rounded to CANDECIMALESCANTIDAD. 2.5
         ' times 3 gives 7.5.
-        PesoTotal = Math.Round(_Peso * Cantidad, CANDECIMALESCANTIDAD)
+        PesoTotal = Math.Round(_Peso * Cantidad, CInt(CANDECIMALESCANTIDAD))
         TxtMoneda30.TextoSQL(CStr(PesoTotal))
     End Sub
 

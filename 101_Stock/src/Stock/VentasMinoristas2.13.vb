@@ -136,7 +136,7 @@ Partial Public Class VentasMinoristas2
                 PumPPromedio = 0
             End If
             If PumPPromedio > 0 Then
-                var = var & " - " & " PP = " & Math.Round(PumPPromedio, CANDECIMALESCANTIDAD)
+                var = var & " - " & " PP = " & Math.Round(PumPPromedio, CInt(CANDECIMALESCANTIDAD))
             End If
         End If
         ' EstadoDetalle 2 is set only by CargarLinea. In that state, row Linea - 1 is overwritten

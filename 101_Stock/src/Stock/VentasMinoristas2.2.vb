@@ -30,7 +30,7 @@ Namespace Stock
 Partial Public Class VentasMinoristas2
     Inherits System.Windows.Forms.Form
 
-    Public sentVentas As New Ventas
+    Public sentVentas As New SentVentas.Ventas
     Dim sentIva As New SentIva.Iva
     Public SentCierreCaja As New CierreCaja
     Dim dtDatos As New DataTable

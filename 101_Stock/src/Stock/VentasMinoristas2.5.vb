@@ -139,7 +139,7 @@ Partial Public Class VentasMinoristas2
             TextBox12.DataBindings.Add(New Binding("Text", dsIva, "Table.CODIVA"))
             ' Val turns an empty code into 0 instead of throwing, so a missing default IVA reaches
             ' the check in Finally.
-            dtIva = sentIva.DsRecorrerDescripcion(CLng(Val(TextBox12.Text)))
+            dtIva = sentIva.DsRecorrerDescripcion(CLng(Val(TextBox12.Text)), EmpCodigo)
 
             ' Same bind-then-clear pattern: the percentage and coefficient are copied once and the
             ' controls are left unbound.

@@ -393,7 +393,7 @@ Partial Public Class VentasMinoristas2
         ' starting at the first row. The flag is cleared so later navigation reuses this list.
         If CargarDatos Then
             dtCodigo.Rows.Clear()
-            dtCodigo = sentVentas.DsRecorrerCodigo(EmpCodigo, 1)
+            dtCodigo = sentVentas.DsRecorrerCodigo(EmpCodigo, 1).Tables(0)
             AsignarDataBinds()
             CargarDatos = False
         End If

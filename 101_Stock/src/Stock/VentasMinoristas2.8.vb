@@ -17,7 +17,7 @@ Partial Public Class VentasMinoristas2
     Public Function SugerirPrecio(ByVal CodProducto As Long, ByVal CodSucursal As Long, ByVal CodPrioridad As Long, ByVal TipoCliente As Long) As Decimal
         Dim i As Int32
 
-        detPrecio = ProductoPrecio(CodProducto, Principal.EmpCodigo, CodSucursal)
+        detPrecio = sentVentas.ProductoPrecio(CodProducto, Principal.EmpCodigo, CodSucursal)
         RetornarPrioridad = 0
         ' With no price rows both loops do nothing, so this 0 is the price shown and returned.
         If detPrecio.Rows.Count = 0 Then

@@ -118,7 +118,7 @@ Partial Public Class VentasMinoristas2015
         Dim PesoUnitario As Decimal = CDec(TxtMoneda26.Text)
         Dim CantidadEnvase As Decimal = CDec(TxtMoneda28.Text)
         ' Total weight rounded to CANDECIMALESCANTIDAD, e.g. 2.5 × 3 = 7.5.
-        Dim PesoTotal As Decimal = Math.Round(PesoUnitario * CantidadEnvase, CANDECIMALESCANTIDAD)
+        Dim PesoTotal As Decimal = Math.Round(PesoUnitario * CantidadEnvase, CInt(CANDECIMALESCANTIDAD))
         TxtMoneda30.TextoSQL(CStr(PesoTotal))
     End Sub
 

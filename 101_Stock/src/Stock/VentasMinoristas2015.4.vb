@@ -193,7 +193,7 @@ Partial Public Class VentasMinoristas2015
             TxtMoneda23.DataBindings.Clear()
             ds = funcion.Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", EmpCodigo, "PRIORIDAD")
             TextBox12.DataBindings.Add(New System.Windows.Forms.Binding("Text", ds, "Table.CODIVA"))
-            dt = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text))
+            dt = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New System.Windows.Forms.Binding("Text", dt, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New System.Windows.Forms.Binding("Text", dt, "Table.COHEFICIENTE"))
             TxtMoneda22.DataBindings.Clear()
@@ -212,7 +212,7 @@ Partial Public Class VentasMinoristas2015
     Private Sub OrdenPrioridad()
         Try
             Dim dt As New DataTable
-            dt = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
+            dt = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo).Tables(0)
             TextBox14.Tag = dt.Rows(0).Item("CODPRIORIDAD")
         Catch
         Finally

@@ -1,0 +1,156 @@
+Imports System.Data.SqlClient
+
+''' <summary>
+''' The sale as the counter screens (VentasMinoristas, VentasMinoristas2, VentasMinoristas2015,
+''' VentasMinoristasCaja, VentasMayoristas) hand it in: the branch it belongs to first, the
+''' containers (envases) and estimates of the sale, the scale's ticket; and what they read back
+''' through the order sales' data class, which holds the same readers.
+''' </summary>
+Partial Public Class Ventas
+
+    ''' <summary>
+    ''' Saves the sale through the full insertar (its number from the point of issue, lines, stock,
+    ''' instalments and collection), then its containers (VENTASENVASE), its marked estimates
+    ''' (VENTASPRESUPUESTO) and the scale's ticket it came from (VENTAS.CODTICKET, the ticket's
+    ''' lines no longer pending). Gives the sale's code, 0 when nothing was saved (mensaje says why).
+    ''' </summary>
+    Public Function Insertar(ByVal codSucursalPertenece As String, ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Integer,
+                             ByVal numSucursal As String, ByVal codCliente As Long, ByVal codComprobante As Integer, ByVal numVenta As String, ByVal numVentaTimbrado As String,
+                             ByVal fechaVenta As Date, ByVal cotizacion1 As String, ByVal cotizacion2 As String, ByVal total_exenta As String, ByVal total_gravada As String,
+                             ByVal total_iva As String, ByVal total_descuento As String, ByVal porcendescuento As String, ByVal codvendedor As Integer, ByVal estado As Integer,
+                             ByVal tipoVenta As String, ByVal detalles As DataTable, ByVal detcobranza As DataTable, ByVal modalidad As String, ByVal direnvio As String,
+                             ByVal codigo_ip As String, ByVal dtPresupuestoVenta As DataTable, ByVal dtEnvase As DataTable, ByVal tipoprecio As Integer, ByVal puntoExpedicion As String,
+                             ByVal codSucursalTimbrado As String, ByVal IVA_VENTAS As String, ByVal IRE_VENTAS As String, ByVal IRP_RSP_VENTAS As String, ByVal NOIMPUTA_VENTAS As String,
+                             ByVal imprimeCI As Object, ByRef mensaje As String, ByVal dtFormaCobro As DataTable, ByVal dtTarjeta As DataTable, ByVal dtCheque As DataTable,
+                             ByVal dtNotaCredito As DataTable, ByVal dtRetencion As DataTable, ByVal vuelto As String, ByVal numCaja As String, ByVal numSucursalCaja As String,
+                             ByVal codTicket As String, ByVal codTransferencia As String, ByVal dtTDJRegalo As DataTable) As Long
+        Dim formaCobro As DataTable = If(dtFormaCobro, New DataTable)
+        Dim cheques As DataTable = If(dtCheque, New DataTable)
+        Dim codVenta As Long = insertar(codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, numVentaTimbrado, fechaVenta, cotizacion1, cotizacion2,
+                                        total_exenta, total_gravada, total_iva, total_descuento, porcendescuento, codvendedor, estado, tipoVenta, LineasVenta(detalles), detcobranza,
+                                        modalidad, codigo_ip, tipoprecio, direnvio, codigo_ip, codComprobante, "0", "0", 0, 0, 0, 0, numSucursal, "0", codSucursalTimbrado,
+                                        puntoExpedicion, CLng(Val(numCaja)), If(vuelto, "0"), formaCobro, cheques, If(dtTarjeta, New DataTable), If(dtNotaCredito, New DataTable),
+                                        "0", "1", "", IVA_VENTAS, IRE_VENTAS, IRP_RSP_VENTAS, NOIMPUTA_VENTAS)
+        If codVenta = 0 Then
+            mensaje = "El registro no se ha grabado"
+            Return 0
+        End If
+        If dtEnvase IsNot Nothing Then
+            For Each envase As DataRow In dtEnvase.Rows
+                Escribir("INSERT INTO VENTASENVASE (CODVENTA, CODPRODUCTO, LINEANUMERO, CODENVASE, CANTIDAD, PESO, CONTROLARPESO, CONTROLARSTOCK) " &
+                         "VALUES (@VENTA, @PRODUCTO, @LINEA, @ENVASE, @CANTIDAD, @PESO, @CPESO, @CSTOCK)", "@VENTA", codVenta, "@PRODUCTO", Val(envase("CodProducto") & ""),
+                         "@LINEA", Val(envase("Lin") & ""), "@ENVASE", Val(envase("CodEnvase") & ""), "@CANTIDAD", Numero(envase("Cantidad")), "@PESO", Numero(envase("Peso")),
+                         "@CPESO", Val(envase("ControlarPeso") & ""), "@CSTOCK", Val(envase("ControlarStock") & ""))
+            Next
+        End If
+        If dtPresupuestoVenta IsNot Nothing AndAlso dtPresupuestoVenta.Columns.Contains("CodPresupuestoVenta") Then
+            For Each presupuesto As DataRow In dtPresupuestoVenta.Rows
+                Escribir("INSERT INTO VENTASPRESUPUESTO (CODVENTA, CODPRESUPUESTO) VALUES (@VENTA, @PRESUPUESTO) " &
+                         "UPDATE PRESUPUESTOVENTAS SET CODVENTAS = @VENTA WHERE CODPRESUPUESTO = @PRESUPUESTO", "@VENTA", codVenta, "@PRESUPUESTO", Val(presupuesto("CodPresupuestoVenta") & ""))
+            Next
+        End If
+        If Val(codTicket) > 0 Then
+            Escribir("UPDATE VENTAS SET CODTICKET = @TICKET WHERE CODVENTA = @VENTA UPDATE VENTASBALANZA SET ESTADO = 1 WHERE CODTICKET = @TICKET",
+                     "@TICKET", Val(codTicket), "@VENTA", codVenta)
+        End If
+        Return codVenta
+    End Function
+
+    ''' <summary>
+    ''' Deletes the sale as the full eliminar does (its stock back, its instalments and collection
+    ''' gone), with its containers.
+    ''' </summary>
+    Public Function Eliminar(ByVal cod_venta As Long, ByVal codigo_sucursal As Long, ByVal detalles As DataTable, ByVal detcobranza As DataTable, ByVal codEmpresa As Long,
+                             ByVal codMoneda As Long, ByVal cotizacion1 As String, ByVal cotizacion2 As String, ByVal numero As String, ByVal codComprobante As Long,
+                             ByVal codUsuario As Long, ByVal fecha As String, ByVal importe As String, ByVal codCliente As Long, ByVal estado As Long, ByVal dtEnvase As DataTable) As Boolean
+        If Not eliminar(cod_venta, codigo_sucursal, LineasVenta(detalles), detcobranza, codUsuario, codEmpresa, numero, codComprobante, codMoneda, codCliente, importe,
+                        cotizacion1, cotizacion2, estado, fecha) Then Return False
+        Escribir("DELETE FROM VENTASENVASE WHERE CODVENTA = @VENTA", "@VENTA", cod_venta)
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' The counter screens' lines under the names the full insertar and eliminar read: the
+    ''' product's barcode as Codigo, its currency as codmoneda, no order line nor promotion, the
+    ''' line's amount as importe.
+    ''' </summary>
+    Private Shared Function LineasVenta(ByVal detalles As DataTable) As DataTable
+        Dim lineas As DataTable = detalles.Copy()
+        For Each columna As String() In {New String() {"Codigo", "CodigoBarra"}, New String() {"codmoneda", "CodMonedaProducto"}}
+            If Not lineas.Columns.Contains(columna(0)) AndAlso lineas.Columns.Contains(columna(1)) Then lineas.Columns.Add(columna(0), GetType(String), columna(1))
+        Next
+        For Each columna As String In {"LINEAPEDIDO", "CODPROMOCION", "importe"}
+            If Not lineas.Columns.Contains(columna) Then lineas.Columns.Add(New DataColumn(columna, GetType(Long)) With {.DefaultValue = 0L})
+        Next
+        Return lineas
+    End Function
+
+    ''' <summary>A screen's amount ("1.234,5") as SQL's number.</summary>
+    Private Shared Function Numero(ByVal valor As Object) As Decimal
+        Return CDec(Val((valor & "").Replace(".", "").Replace(",", ".")))
+    End Function
+
+    ''' <summary>The sale with its collection (the order sales' reader).</summary>
+    Public Function DsRecorrerDescripcion(ByVal codigo_de_busqueda As Long) As DataTable
+        Return New SenVentasOrdenes.VentasOrdenes().DsRecorrerDescripcion(codigo_de_busqueda)
+    End Function
+
+    ''' <summary>The containers of the sale.</summary>
+    Public Function DsRecorrerEnvase(ByVal codigo As Long) As DataTable
+        Return New SenVentasOrdenes.VentasOrdenes().DsRecorrerEnvase(codigo)
+    End Function
+
+    ''' <summary>The estimates the sale took in.</summary>
+    Public Function DsRecorrerPresupuestoVenta(ByVal codigo As Long) As DataTable
+        Return New SenVentasOrdenes.VentasOrdenes().DsRecorrerPresupuestoVenta(codigo)
+    End Function
+
+    ''' <summary>The product's stock in the branch.</summary>
+    Public Function ProductoSucursal(ByVal codigoProducto As Long, ByVal codigoSucursal As Long) As Decimal
+        Return New SenVentasOrdenes.VentasOrdenes().ProductoSucursal(codigoProducto, codigoSucursal)
+    End Function
+
+    ''' <summary>VentasMinoristas2015's list of the sales to move through: the codes of DsRecorrerCodigo.</summary>
+    Public Function DsRecorrerCodigoVentas2015(ByVal codigo_empresa As Long, ByVal tipoprecio As Integer) As DataTable
+        Return DsRecorrerCodigo(codigo_empresa, tipoprecio).Tables(0)
+    End Function
+
+    ''' <summary>VentasMinoristas2015's sale with its collection.</summary>
+    Public Function DsRecorrerDescripcionVentas2015(ByVal codigo_de_busqueda As Long) As DataTable
+        Return DsRecorrerDescripcion(codigo_de_busqueda)
+    End Function
+
+    ''' <summary>
+    ''' The scale's tickets read from its files (Ticket, CodigoOriginal, Fecha, Hora, Vendedor,
+    ''' Cantidad, Precio, Importe; the branch as SucPertenece) into VENTASBALANZA, pending (ESTADO 0):
+    ''' the lines of one ticket number, date and time share a CODTICKET. Gives the lines written.
+    ''' </summary>
+    Public Function InsertarDeBalanza(ByVal dtTicket As DataTable, ByVal codUsuario As Long, ByVal codEmpresa As Long) As Integer
+        Dim escritas As Integer = 0
+        For Each linea As DataRow In dtTicket.Rows
+            Escribir("DECLARE @CODTICKET NUMERIC(18) = (SELECT MAX(CODTICKET) FROM VENTASBALANZA WHERE NUMTICKET = @NUMTICKET AND FECHA = @FECHA AND HORA = @HORA " &
+                     "AND CODSUCURSALPERTENECE = @SUCURSAL AND CODEMPRESA = @EMPRESA) " &
+                     "IF @CODTICKET IS NULL SET @CODTICKET = (SELECT ISNULL(MAX(CODTICKET), 0) + 1 FROM VENTASBALANZA) " &
+                     "INSERT INTO VENTASBALANZA (CODTICKET, NUMTICKET, CODIGOPRODUCTO, FECHA, HORA, CODVENDEDOR, CANTIDAD, PRECIO, IMPORTE, CODSUCURSALPERTENECE, CODEMPRESA, CODUSUARIO, ESTADO, FECGRA) " &
+                     "VALUES (@CODTICKET, @NUMTICKET, @PRODUCTO, @FECHA, @HORA, @VENDEDOR, @CANTIDAD, @PRECIO, @IMPORTE, @SUCURSAL, @EMPRESA, @USUARIO, 0, GETDATE())",
+                     "@NUMTICKET", linea("Ticket") & "", "@PRODUCTO", linea("CodigoOriginal") & "", "@FECHA", CDate(linea("Fecha")), "@HORA", CDate(linea("Hora")).ToString("HH:mm:ss"),
+                     "@VENDEDOR", Val(linea("Vendedor") & ""), "@CANTIDAD", Val(linea("Cantidad") & ""), "@PRECIO", Val(linea("Precio") & ""), "@IMPORTE", Val(linea("Importe") & ""),
+                     "@SUCURSAL", If(dtTicket.Columns.Contains("SucPertenece"), Val(linea("SucPertenece") & ""), 0), "@EMPRESA", codEmpresa, "@USUARIO", codUsuario)
+            escritas += 1
+        Next
+        Return escritas
+    End Function
+
+    ''' <summary>
+    ''' The lines of the scale's ticket (its number, date and time) in the branch: the product's
+    ''' barcode and description, and the weighed amount the screen takes as the line's price.
+    ''' </summary>
+    Public Function DsRecorrerBalanza(ByVal nroTicket As String, ByVal fecha As String, ByVal hora As String, ByVal codEmpresa As Long, ByVal codSucursalPertenece As Object) As DataTable
+        Return Leer("SELECT RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, VB.IMPORTE AS PESOTOTAL, VB.CANTIDAD, VB.PRECIO " &
+                    "FROM VENTASBALANZA VB INNER JOIN PRODUCTOS P ON P.CODIGOORIGINAL = VB.CODIGOPRODUCTO " &
+                    "WHERE VB.NUMTICKET = @NUMTICKET AND CONVERT(VARCHAR(10), VB.FECHA, 103) = @FECHA AND CONVERT(VARCHAR(5), VB.HORA, 108) = @HORA " &
+                    "AND VB.CODEMPRESA = @EMPRESA AND VB.CODSUCURSALPERTENECE = @SUCURSAL",
+                    "@NUMTICKET", nroTicket, "@FECHA", fecha, "@HORA", hora, "@EMPRESA", codEmpresa, "@SUCURSAL", Val(codSucursalPertenece & "")).Tables(0)
+    End Function
+
+End Class
