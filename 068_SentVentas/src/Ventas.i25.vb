@@ -33,4 +33,17 @@ Partial Public Class Ventas
         Return "KuDE guardado en " & archivo & " para " & impresora
     End Function
 
+    ''' <summary>
+    ''' The customer's RUC (tipo 0) or identity number (tipo 1, CLIENTES.NUMCEDULA) takes the one given, as the
+    ''' sale and quote screens ask it before they go on; False when the customer is not there or it fails.
+    ''' </summary>
+    Public Function ActualizaRucCI(ByVal codigo_cliente As Long, ByVal ruc As String, ByVal cedula As String, ByVal tipo As Integer, ByVal codigo_empresa As Long) As Boolean
+        Return New Funcion.Funcion().EnTransaccion(Function(comando)
+                                                       comando.CommandText = "UPDATE CLIENTES SET " & If(tipo = 0, "RUC = @VALOR", "NUMCEDULA = @VALOR") & " WHERE CODCLIENTE = @CLIENTE"
+                                                       comando.Parameters.AddWithValue("@VALOR", If(If(tipo = 0, ruc, cedula), ""))
+                                                       comando.Parameters.AddWithValue("@CLIENTE", codigo_cliente)
+                                                       Return comando.ExecuteNonQuery() > 0
+                                                   End Function)
+    End Function
+
 End Class

@@ -183,4 +183,54 @@ Partial Public Class Funcion
                                      "WHERE D.CODTRANSFERENCIA = @CODIGO AND ISNULL(T.ELECTRONICO, 0) = 1", "@CODIGO", Val(codigo & "")).Rows(0)(0)) > 0
     End Function
 
+    ''' <summary>
+    ''' The cheques received from the customer of this number (through their collection) that stand as bounced
+    ''' (their state's description begins RECHAZ), counted: "0" when it has none, as the sale and quote
+    ''' screens compare it before they warn.
+    ''' </summary>
+    Public Function ChequeRechazado(ByVal numero_cliente As String, ByVal codigo_empresa As Object) As String
+        Return ChequesDelCliente("ISNULL(E.DESESTADO, '') LIKE 'RECHAZ%'", numero_cliente, codigo_empresa)
+    End Function
+
+    ''' <summary>
+    ''' The customer's cheques still in the portfolio (state numbered 0, as the collections record them) that
+    ''' fell due and were not deposited, counted as ChequeRechazado counts.
+    ''' </summary>
+    Public Function ChequeNodepositado(ByVal numero_cliente As String, ByVal codigo_empresa As Object) As String
+        Return ChequesDelCliente("RTRIM(E.NUMESTADO) = '0' AND CH.FECHAVCTO < GETDATE()", numero_cliente, codigo_empresa)
+    End Function
+
+    Private Function ChequesDelCliente(ByVal condicion As String, ByVal numero_cliente As String, ByVal codigo_empresa As Object) As String
+        Return CStr(Tabla_Parametros("SELECT COUNT(*) FROM CHEQUERECIBIDO CH INNER JOIN COBRANZAS CB ON CB.CODCOBRANZA = CH.CODCOBRANZA " &
+            "INNER JOIN CLIENTES C ON C.CODCLIENTE = CB.CODCLIENTE INNER JOIN ESTADOCHEQUE E ON E.CODESTADO = CH.CODESTADO " &
+            "WHERE RTRIM(C.NUMCLIENTE) = @CLIENTE AND CH.CODEMPRESA = @EMPRESA AND " & condicion, "@CLIENTE", If(numero_cliente, "").Trim, "@EMPRESA", Val(codigo_empresa)).Rows(0)(0))
+    End Function
+
+    ''' <summary>
+    ''' The customer's IRP total (CLIENTES.IRP_TOTAL): what its sales that are imputed to the IRP (IMPUTAIRP_RSP)
+    ''' and stand (not cancelled, ESTADO 5) add up, in the first currency at each sale's rate.
+    ''' </summary>
+    Public Sub ActualizaIRP(ByVal codigo_cliente As Object, ByVal codigo_empresa As Object)
+        EnTransaccion(Function(comando)
+                          comando.CommandText = "UPDATE CLIENTES SET IRP_TOTAL = (SELECT ISNULL(SUM(V.TOTALVENTA * ISNULL(V.COTIZACION1, 1)), 0) FROM VENTAS V " &
+                              "WHERE V.CODCLIENTE = @CLIENTE AND V.CODEMPRESA = @EMPRESA AND ISNULL(V.IMPUTAIRP_RSP, 0) = 1 AND ISNULL(V.ESTADO, 0) <> 5) WHERE CODCLIENTE = @CLIENTE"
+                          comando.Parameters.AddWithValue("@CLIENTE", Val(codigo_cliente))
+                          comando.Parameters.AddWithValue("@EMPRESA", Val(codigo_empresa))
+                          comando.ExecuteNonQuery()
+                          Return True
+                      End Function)
+    End Sub
+
+    ''' <summary>The company's wait for the RUC check with the authority (VENTASCONFIG.TIMEOUTCONSULTARUC, milliseconds); 0, the service's own, when it sets none.</summary>
+    Public Function GetTimeoutConsultaRUC(ByVal codigo_empresa As Object) As Integer
+        Dim filas As DataTable = Tabla_Parametros("SELECT ISNULL(MAX(TIMEOUTCONSULTARUC), 0) FROM VENTASCONFIG WHERE CODEMPRESA = @EMPRESA", "@EMPRESA", Val(codigo_empresa))
+        Return CInt(filas.Rows(0)(0))
+    End Function
+
+    ''' <summary>The company's reasons for a lost quote (MOTIVOPRESUPUESTOPERDIDO), as Codigo and Nombre, for the quote's list.</summary>
+    Public Function GetMotivosPresupuestoPerdido(ByVal codigo_empresa As Object) As DataTable
+        Return Tabla_Parametros("SELECT CODMOTIVOPRESUPUESTOPERDIDO AS Codigo, RTRIM(DESMOTIVOPRESUPUESTOPERDIDO) AS Nombre FROM MOTIVOPRESUPUESTOPERDIDO " &
+            "WHERE CODEMPRESA = @EMPRESA ORDER BY DESMOTIVOPRESUPUESTOPERDIDO", "@EMPRESA", Val(codigo_empresa))
+    End Function
+
 End Class

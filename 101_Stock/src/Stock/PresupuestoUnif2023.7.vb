@@ -177,7 +177,7 @@ Partial Public Class PresupuestoUnif2023
             TextBox12.DataBindings.Add(New Binding("Text", dtPredeterminado, "Table.CODIVA"))
 
             ' Val gives 0 for an empty code, so the lookup then runs with code 0.
-            DsIva = sentIva.DsRecorrerDescripcion(CLng(Val(TextBox12.Text)), EmpCodigo)
+            DsIva = sentIva.DsRecorrerDescripcion2(CLng(Val(TextBox12.Text)), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", DsIva, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", DsIva, "Table.COHEFICIENTE"))
 

@@ -149,7 +149,7 @@ Partial Public Class PresupuestoVenta
             dsCotizacion = sentFuncion.Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", Principal.EmpCodigo, "PRIORIDAD")
             TextBox12.DataBindings.Add(New Binding("Text", dsCotizacion, "Table.CODIVA"))
             ' If no default VAT row was bound, Val of the empty text is 0.
-            dsDescripcion = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text), Principal.EmpCodigo)
+            dsDescripcion = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), Principal.EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", dsDescripcion, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", dsDescripcion, "Table.COHEFICIENTE"))
             ' Bindings are dropped after the percentage and coefficient are copied into the

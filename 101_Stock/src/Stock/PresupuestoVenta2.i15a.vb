@@ -8,10 +8,7 @@ Partial Public Class PresupuestoVenta2
     Dim _BusquedaEspecial As Boolean
 
     Private Sub ImpPresupuesto(ByVal impresora As String)
-        Dim reporte As New Reportes.infPresupuestonuevo
-        reporte.SetDataSource(informe.ImpPresupuestos(New Funcion.Sistema().AppPath(False) & "/DsBalance.xsd", EmpCodigo, EmpDescripcion, SucCodigo, SucDescripcion, CLng(TextBox1.Text), canDecimales, "NEL"))
-        reporte.PrintOptions.PrinterName = impresora
-        reporte.PrintToPrinter(1, False, 0, 0)
+        ImprimirPresupuestoEn(impresora, CLng(TextBox1.Text), canDecimales)
     End Sub
 
 End Class

@@ -192,7 +192,7 @@ Partial Public Class PresupuestoVentaDolar
 
             Me.TextBox12.DataBindings.Add(New Binding("Text", Ds, "Table.CODIVA"))
             ' Val returns 0 when no default VAT code was bound.
-            Ds2 = sentIva.DsRecorrerDescripcion(Val(Me.TextBox12.Text), Principal.EmpCodigo)
+            Ds2 = sentIva.DsRecorrerDescripcion2(Val(Me.TextBox12.Text), Principal.EmpCodigo)
             Me.TxtMoneda22.DataBindings.Add(New Binding("Text", Ds2, "Table.PORCENTAJEIVA"))
             Me.TxtMoneda23.DataBindings.Add(New Binding("Text", Ds2, "Table.COHEFICIENTE"))
 

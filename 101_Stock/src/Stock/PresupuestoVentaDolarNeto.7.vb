@@ -312,7 +312,7 @@ Partial Public Class PresupuestoVentaDolarNeto
             ds = sentFuncion.Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", Principal.EmpCodigo, "PRIORIDAD")
 
             TextBox12.DataBindings.Add(New Binding("Text", ds, "Table.CODIVA"))
-            dsIva = sentIva.DsRecorrerDescripcion(CLng(Val(TextBox12.Text)), Principal.EmpCodigo)
+            dsIva = sentIva.DsRecorrerDescripcion2(CLng(Val(TextBox12.Text)), Principal.EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", dsIva, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", dsIva, "Table.COHEFICIENTE"))
             TxtMoneda22.DataBindings.Clear()

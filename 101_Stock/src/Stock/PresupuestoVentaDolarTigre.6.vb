@@ -85,7 +85,7 @@ Partial Public Class PresupuestoVentaDolarTigre
             dsIva = sentFuncion.Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", Principal.EmpCodigo, "PRIORIDAD")
             TextBox12.DataBindings.Add(New Binding("Text", dsIva, "Table.CODIVA"))
 
-            dsIva2 = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text), Principal.EmpCodigo)
+            dsIva2 = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), Principal.EmpCodigo)
 
             TxtMoneda22.DataBindings.Add(New Binding("Text", dsIva2, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", dsIva2, "Table.COHEFICIENTE"))

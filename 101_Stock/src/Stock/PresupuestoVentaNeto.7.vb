@@ -386,7 +386,7 @@ Partial Public Class PresupuestoVentaNeto
 
             ' Val returns 0 for empty or non-numeric text, so a missing default VAT looks up code
             ' 0.
-            DatosIva = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text), Principal.EmpCodigo)
+            DatosIva = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), Principal.EmpCodigo)
 
             ' Both values are copied once and then unbound, so TextoSQL formats them as plain
             ' text.

@@ -191,7 +191,7 @@ Partial Public Class PresupuestoVentaTigre
             Me.TextBox12.DataBindings.Add(New Binding("Text", dsiva, "Table.CODIVA"))
 
             ' Val returns 0 when TextBox12 is empty.
-            dsivaDescripcion = sentIva.DsRecorrerDescripcion(Val(Me.TextBox12.Text), EmpCodigo)
+            dsivaDescripcion = sentIva.DsRecorrerDescripcion2(Val(Me.TextBox12.Text), EmpCodigo)
             Me.TxtMoneda22.DataBindings.Add(New Binding("Text", dsivaDescripcion, "Table.PORCENTAJEIVA"))
             Me.TxtMoneda23.DataBindings.Add(New Binding("Text", dsivaDescripcion, "Table.COHEFICIENTE"))
             ' This uses the same bind-then-clear step as the rate fields, keeping the values
