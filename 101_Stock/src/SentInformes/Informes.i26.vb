@@ -932,5 +932,124 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Promociones y máquinas "
+
+    ''' <summary>
+    ''' Promociones: the promotions (P) of the branches (S), products (PP: NUMPRODUCTO is the
+    ''' product's code) and dates and state of condicion, with their list, discount and limit.
+    ''' </summary>
+    Public Function infRangoPromociones(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                        ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal moneda As Integer, ByVal condicion As String, ByVal tipo As Integer) As DataSet
+        Return LlenarInforme("Promociones", "SELECT RTRIM(P.NUMPROMOCION) AS NUMPROMOCION, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
+            "PP.NUMPRODUCTO, PP.DESPRODUCTO, ISNULL(RTRIM(LP.DESLISTA), '') AS DESLISTA, CONVERT(VARCHAR(10), P.FECHA_INICIO, 103) AS FECHAINICIO, " &
+            "CONVERT(VARCHAR(10), P.FECHA_FIN, 103) AS FECHAFIN, ISNULL(P.PORCEN_DESC, 0) AS PORCENTAJE, ISNULL(P.CANTIDAD, 0) AS CANTIDAD, ISNULL(P.TOTAL_LIM_DESC, 0) AS LIMITE, " &
+            "ISNULL(P.UTILIZADO_DESC, 0) AS UTILIZADO, ISNULL(P.SALDO_DESC, 0) AS SALDO, CASE ISNULL(P.ESTADO, 0) WHEN 0 THEN 'ACTIVO' ELSE 'INACTIVO' END AS ESTADO " &
+            "FROM PROMOCION P INNER JOIN (SELECT CODPRODUCTO, RTRIM(CODIGOBARRA) AS NUMPRODUCTO, RTRIM(DESPRODUCTO) AS DESPRODUCTO FROM PRODUCTOS) PP ON PP.CODPRODUCTO = P.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = P.CODSUCURSAL LEFT JOIN TIPOLISTA LP ON LP.CODLISTA = P.CODLISTA " &
+            "WHERE P.CODEMPRESA = @EMPRESA " & condicion & " ORDER BY NUMSUCURSAL, NUMPROMOCION",
+            "TIPO", tipo, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDEPRODUCTO", desProductoDesde, "HASTAPRODUCTO", desProductoHasta,
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>Máquinas, cantidades: what the machines of each customer served (MAQUINACONSUMO) in the sales of the dates, by customer and machine.</summary>
+    Public Function infRangoMaquinasCant(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                         ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                         ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                         ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                         ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return ConsumoMaquinas("MaquinasCant", "CL.NUMCLIENTE, CL.APELLIDO, CL.NOMBRE, M.NUMMAQUINA, M.DESMAQUINA", "RTRIM(CL.NUMCLIENTE) AS NUMCLIENTE, " &
+            "ISNULL(RTRIM(CL.APELLIDO), '') + ' ' + ISNULL(RTRIM(CL.NOMBRE), '') AS DESCLIENTE, RTRIM(M.NUMMAQUINA) AS NUMMAQUINA, RTRIM(M.DESMAQUINA) AS DESMAQUINA",
+            "NUMCLIENTE, NUMMAQUINA", condicion, fechaDesde, fechaHasta, tipo, desClienteDesde, desClienteHasta, desVendedorDesde, desVendedorHasta)
+    End Function
+
+    ''' <summary>Máquinas, totales: the same, one row a machine.</summary>
+    Public Function infRangoMaquinasCantTotal(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                              ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                              ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                              ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                              ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return ConsumoMaquinas("MaquinasCantTotal", "M.NUMMAQUINA, M.DESMAQUINA", "RTRIM(M.NUMMAQUINA) AS NUMMAQUINA, RTRIM(M.DESMAQUINA) AS DESMAQUINA", "NUMMAQUINA",
+                               condicion, fechaDesde, fechaHasta, tipo, desClienteDesde, desClienteHasta, desVendedorDesde, desVendedorHasta)
+    End Function
+
+    ''' <summary>
+    ''' The sums of each kind of cup that the machines (M) served in the sales (V) of the dates, by
+    ''' the columns of grupo (shown as columnas), for the customers (CL, city C, seller VE) of condicion.
+    ''' </summary>
+    Private Function ConsumoMaquinas(ByVal tabla As String, ByVal grupo As String, ByVal columnas As String, ByVal orden As String, ByVal condicion As String,
+                                     ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal tipo As Integer, ByVal desClienteDesde As String, ByVal desClienteHasta As String,
+                                     ByVal desVendedorDesde As String, ByVal desVendedorHasta As String) As DataSet
+        Return LlenarInforme(tabla, "SELECT " & columnas & ", SUM(ISNULL(MCO.CORTO, 0)) AS CORTO, SUM(ISNULL(MCO.LARGO, 0)) AS LARGO, SUM(ISNULL(MCO.CORTADO, 0)) AS CORTADO, " &
+            "SUM(ISNULL(MCO.CLECHE, 0)) AS CLECHE, SUM(ISNULL(MCO.CAPU, 0)) AS CAPU, SUM(ISNULL(MCO.CHOCO, 0)) AS CHOCO, SUM(ISNULL(MCO.SOLA, 0)) AS SOLA, " &
+            "SUM(ISNULL(MCO.COCIDO, 0)) AS COCIDO FROM MAQUINACONSUMO MCO INNER JOIN VENTAS V ON V.CODVENTA = MCO.CODVENTA " &
+            "INNER JOIN MAQUINA M ON M.CODMAQUINA = MCO.CODMAQUINA INNER JOIN CLIENTES CL ON CL.CODCLIENTE = MCO.CODCLIENTE " &
+            "LEFT JOIN CIUDAD C ON C.CODCIUDAD = CL.CODCIUDAD LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = CL.CODVENDEDOR " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 AND (@DESDE IS NULL OR V.FECHAVENTA >= @DESDE) " &
+            "AND (@HASTA IS NULL OR V.FECHAVENTA < DATEADD(DAY, 1, @HASTA)) " & condicion & " GROUP BY " & grupo & " ORDER BY " & orden,
+            "@DESDE", Fecha(fechaDesde), "@HASTA", Fecha(fechaHasta), "TIPO", tipo, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta,
+            "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+    ''' <summary>
+    ''' Máquinas por Cliente: the machines that each customer (CL, city CU, seller V) of condicion
+    ''' holds (MC), those with a sale in the dates of condicionFecha.
+    ''' </summary>
+    Public Function infRangoMaquinasClientes(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                             ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                             ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                             ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                             ByVal moneda As Integer, ByVal condicion As String, ByVal condicionFecha As String, ByVal orden As String, ByVal decimales As Integer,
+                                             ByVal tipo As Integer) As DataSet
+        Return LlenarInforme("MaquinasClientes", "SELECT RTRIM(CL.NUMCLIENTE) AS NUMCLIENTE, ISNULL(RTRIM(CL.APELLIDO), '') + ' ' + ISNULL(RTRIM(CL.NOMBRE), '') AS DESCLIENTE, " &
+            "ISNULL(RTRIM(CU.DESCIUDAD), '') AS DESCIUDAD, ISNULL(RTRIM(V.DESVENDEDOR), '') AS DESVENDEDOR, RTRIM(MC.NUMMAQUINA) AS NUMMAQUINA, " &
+            "ISNULL(RTRIM(M.DESMAQUINA), '') AS DESMAQUINA, ISNULL(RTRIM(MC.OBSERVACION), '') AS OBSERVACION FROM MAQUINACLIENTE MC " &
+            "INNER JOIN CLIENTES CL ON CL.CODCLIENTE = MC.CODCLIENTE LEFT JOIN MAQUINA M ON M.CODMAQUINA = MC.CODMAQUINA " &
+            "LEFT JOIN CIUDAD CU ON CU.CODCIUDAD = CL.CODCIUDAD LEFT JOIN VENDEDOR V ON V.CODVENDEDOR = CL.CODVENDEDOR " &
+            "WHERE CL.CODEMPRESA = @EMPRESA " & condicion & condicionFecha & " ORDER BY NUMCLIENTE, NUMMAQUINA",
+            "TIPO", tipo, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta,
+            "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+#End Region
+
+#Region " Remisiones anuladas "
+
+    ''' <summary>
+    ''' Remisiones Anuladas: the customers' remissions (R, REMISIONCLIENTE) voided (ESTADO 1, as
+    ''' Devolucion's annulment leaves them) of the branches (S), sellers (VE), numbers, voucher types
+    ''' (TC) and dates of condiciones, with their total in the report's currency.
+    ''' </summary>
+    Public Function InfRemisionesAnuladas(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal sucursalDesde As String, ByVal sucursalHasta As String,
+                                          ByVal numeroDesde As String, ByVal numeroHasta As String, ByVal desMoneda As String, ByVal comprobanteDesde As String,
+                                          ByVal comprobanteHasta As String, ByVal cotizacion As String, ByVal moneda As Long, ByVal desSucursalDesde As String,
+                                          ByVal desSucursalHasta As String, ByVal desComprobanteDesde As String, ByVal desComprobanteHasta As String, ByVal decimales As Integer,
+                                          ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("RemisionesAnuladas", "SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(TC.DESCOMPROBANTE), '') AS DESCOMPROBANTE, " &
+            "RTRIM(R.NUMREMISIONCLIENTE) AS NUMERO, CONVERT(VARCHAR(10), R.FECHADEVOLUCION, 103) AS FECHA, " &
+            "LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, ISNULL(RTRIM(VE.DESVENDEDOR), '') AS DESVENDEDOR, " &
+            EnMoneda("ISNULL(R.TOTALDEVOLUCION, 0)", "R") & " AS TOTAL, ISNULL(RTRIM(R.OBSERVACION), '') AS OBSERVACION " &
+            "FROM REMISIONCLIENTE R INNER JOIN SUCURSAL S ON S.CODSUCURSAL = R.CODSUCURSAL LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = R.CODCOMPROBANTE " &
+            "LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = R.CODVENDEDOR LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = R.CODCLIENTE " &
+            "WHERE R.CODEMPRESA = @EMPRESA AND R.ESTADO = 1 " & condiciones & " ORDER BY NUMSUCURSAL, R.FECHADEVOLUCION, NUMERO",
+            ConMoneda(moneda, cotizacion, decimales, "MONEDA", desMoneda, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde,
+                      "HASTASUCURSAL", desSucursalHasta, "DESDENUMERO", numeroDesde, "HASTANUMERO", numeroHasta, "DESDECOMPROBANTE", desComprobanteDesde,
+                      "HASTACOMPROBANTE", desComprobanteHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta))
+    End Function
+
+    ''' <summary>
+    ''' Remisiones Anuladas (RangoRemisionAnulado): the delivery notes (VE, REMISION) voided (ESTADO
+    ''' 1) of the branches (SD), voucher types (T), numbers and dates of condiciones.
+    ''' </summary>
+    Public Function infRemisionAnulado(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("RemisionAnulado", "SELECT SD.NUMSUCURSAL, RTRIM(SD.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(T.DESCOMPROBANTE), '') AS DESCOMPROBANTE, " &
+            "RTRIM(VE.NUMREMISION) AS NUMREMISION, CONVERT(VARCHAR(10), VE.FECHAENTREGA, 103) AS FECHAENTREGA, " &
+            "RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, '')) AS CLIENTE FROM REMISION VE INNER JOIN SUCURSAL SD ON SD.CODSUCURSAL = VE.CODSUCURSAL " &
+            "LEFT JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = VE.CODCOMPROBANTE LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = VE.CODCLIENTE " &
+            "WHERE VE.CODEMPRESA = @EMPRESA AND VE.ESTADO = 1 " & condiciones & " ORDER BY SD.NUMSUCURSAL, VE.NUMREMISION",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
