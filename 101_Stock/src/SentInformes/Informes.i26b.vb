@@ -98,5 +98,26 @@ Partial Public Class Informes
         Return Comprobante("", cabecera, detalle, empCodigo, Empresa(empCodigo), "", codReposicion, canDecimales)
     End Function
 
+    ''' <summary>
+    ''' Remisiones Duplicadas: the lines of the sales in force of condiciones (V, S, TC, C, VN, P, L, R,
+    ''' RP) that more than one delivery note not voided (REMISION, ESTADO 1 is voided) delivers, one row
+    ''' a note and line.
+    ''' </summary>
+    Public Function infEntregasDuplicadas(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal tipoVenta As String, ByVal moneda As String,
+                                          ByVal condiciones As String) As DataSet
+        Return LlenarInforme("EntregasDuplicadas", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(TC.DESCOMPROBANTE), '') AS DESCOMPROBANTE, " &
+            "RTRIM(V.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, RTRIM(ISNULL(C.APELLIDO, '')) + ' ' + RTRIM(ISNULL(C.NOMBRE, '')) AS CLIENTE, " &
+            "RTRIM(ISNULL(VN.DESVENDEDOR, '')) AS VENDEDOR, RTRIM(RE.NUMREMISION) AS NUMREMISION, CONVERT(VARCHAR(10), RE.FECHAENTREGA, 103) AS FECHAENTREGA, " &
+            "RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, D.CANTIDADVENTA " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN REMISION RE ON RE.CODVENTA = V.CODVENTA AND ISNULL(RE.ESTADO, 0) <> 1 INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE LEFT JOIN CLIENTES C ON C.CODCLIENTE = V.CODCLIENTE " &
+            "LEFT JOIN VENDEDOR VN ON VN.CODVENDEDOR = V.CODVENDEDOR LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
+            "LEFT JOIN RUBROCLIENTE RP ON RP.CODRUBROCLIENTE = C.CODRUBROCLIENTE " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) = 0 AND (SELECT COUNT(*) FROM REMISION RD WHERE RD.CODVENTA = V.CODVENTA AND ISNULL(RD.ESTADO, 0) <> 1) > 1 " &
+            condiciones & " ORDER BY S.NUMSUCURSAL, V.NUMVENTA, RE.NUMREMISION",
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "TIPOVENTA", tipoVenta, "MONEDA", moneda)
+    End Function
+
 End Class
 End Namespace
