@@ -119,5 +119,30 @@ Partial Public Class Informes
             "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "TIPOVENTA", tipoVenta, "MONEDA", moneda)
     End Function
 
+    ''' <summary>
+    ''' The ticket of a sale as Reimpresión Masiva reprints it, one of a range: ImprimirBoletaVenta's, under the
+    ''' name that screen calls; the voucher type stands where the sale's screens hand their type of print.
+    ''' </summary>
+    Public Sub ImprimirBoletaVentaMasivo(ByVal impresora As String, ByVal codVenta As Long, ByVal codSucursal As Long, ByVal cobrador As String, ByVal canDecimales As Integer,
+                                         ByVal codEmpresa As Long, ByVal vuelto As String, ByVal puerto As String, ByVal nroTimbrado As String, ByVal fechaValidez As String,
+                                         ByVal ipMaquina As String, ByVal tipo As String, ByVal texto As String)
+        ImprimirBoletaVenta(impresora, codVenta, codSucursal, cobrador, canDecimales, codEmpresa, vuelto, puerto, nroTimbrado, fechaValidez, ipMaquina, tipo, texto)
+    End Sub
+
+    ''' <summary>
+    ''' The sales that Reimpresión Masiva would reprint: those of the screen's condition on VENTAS (its own
+    ''' WHERE, alias V), with their customer and total; the ranges typed head the listing.
+    ''' </summary>
+    Public Function infRangoReimpresion(ByVal condicion As String, ByVal sucursal As String, ByVal puntoExpedicion As String, ByVal clienteDesde As String,
+                                        ByVal clienteHasta As String, ByVal numeroDesde As String, ByVal numeroHasta As String, ByVal fechaDesde As String,
+                                        ByVal fechaHasta As String) As DataSet
+        Return LlenarInforme("RangoReimpresion", "SELECT RTRIM(V.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, RTRIM(ISNULL(CL.NUMCLIENTE, '')) AS NUMCLIENTE, " &
+            "RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, '')) AS CLIENTE, ISNULL(V.TOTALEXENTA, 0) + ISNULL(V.TOTALGRAVADA, 0) + ISNULL(V.TOTALIVA, 0) - ISNULL(V.TOTALDESCUENTO, 0) AS TOTAL " &
+            "FROM VENTAS V LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE WHERE V.CODEMPRESA = @EMPRESA AND V.CODVENTA IN (SELECT V.CODVENTA FROM VENTAS V WHERE " & condicion & ") " &
+            "ORDER BY V.NUMVENTA",
+            "SUCURSAL", sucursal, "PUNTOEXPEDICION", puntoExpedicion, "CLIENTEDESDE", clienteDesde, "CLIENTEHASTA", clienteHasta, "NUMERODESDE", numeroDesde,
+            "NUMEROHASTA", numeroHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
 End Class
 End Namespace

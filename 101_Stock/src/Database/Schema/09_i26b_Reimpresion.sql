@@ -1,0 +1,8 @@
+-- i26b: the change given and the collector of a cash entry that collects a sale, as the sale's save writes them
+-- (SentVentas.Ventas) and the reprint of its ticket reads them (Reimpresión Masiva).
+CREATE TABLE CAJAINGRESOS (
+    CODINGRESO NUMERIC(18,0) NOT NULL PRIMARY KEY,
+    VUELTO NUMERIC(18,2),
+    CODCOBRADOR NUMERIC(18,0)
+)
+GO
