@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 ''' Records, deletes and lists production orders. Each write runs in a single transaction on a
 ''' connection opened per call.
 ''' </summary>
-Public Class OrdenProduccion
+Partial Public Class OrdenProduccion
 
     Dim funcion As New Funcion.Funcion
     Dim auditoria As New SentAuditoria.Auditoria

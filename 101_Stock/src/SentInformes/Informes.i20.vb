@@ -395,11 +395,20 @@ Partial Public Class Informes
     ''' </summary>
     Public Function ImpEtiquetasCompras(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long,
                                         ByVal decimales As Integer, ByVal desSucursal As String, ByVal codCompra As Long) As DataSet
-        Dim lineas As DataTable = LlenarInforme("Lineas", "SELECT D.LINEANUMERO AS Lin, RTRIM(P.CODIGOBARRA) AS Codigo, RTRIM(P.DESPRODUCTO) AS Descripcion, " &
-            "CONVERT(VARCHAR(20), D.CANTIDADCOMPRA) AS Cantidad, P.CODPRODUCTO AS CodProducto, " &
+        Return EtiquetasLineas("COMPRASDETALLE", "LINEANUMERO", "CANTIDADCOMPRA", "CODCOMPRA", codCompra, codSucursal, decimales, desSucursal)
+    End Function
+
+    ''' <summary>
+    ''' The labels of a document's lines (table detalle, its line, quantity and document's key
+    ''' columns), as ImpEtiquetasCompras gives them.
+    ''' </summary>
+    Private Function EtiquetasLineas(ByVal detalle As String, ByVal linea As String, ByVal cantidad As String, ByVal clave As String, ByVal codigo As Long,
+                                     ByVal codSucursal As Long, ByVal decimales As Integer, ByVal desSucursal As String) As DataSet
+        Dim lineas As DataTable = LlenarInforme("Lineas", "SELECT D." & linea & " AS Lin, RTRIM(P.CODIGOBARRA) AS Codigo, RTRIM(P.DESPRODUCTO) AS Descripcion, " &
+            "CONVERT(VARCHAR(20), D." & cantidad & ") AS Cantidad, P.CODPRODUCTO AS CodProducto, " &
             "CONVERT(VARCHAR(30), ROUND(ISNULL((SELECT MIN(PR.PRECIOVENTA) FROM PRECIO PR WHERE PR.CODPRODUCTO = P.CODPRODUCTO AND PR.CODSUCURSAL = @SUCURSAL), 0), @DECIMALES)) AS Precio " &
-            "FROM COMPRASDETALLE D INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE D.CODCOMPRA = @CODIGO ORDER BY D.LINEANUMERO",
-            "@SUCURSAL", codSucursal, "@DECIMALES", decimales, "@CODIGO", codCompra).Tables(0)
+            "FROM " & detalle & " D INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE D." & clave & " = @CODIGO ORDER BY D." & linea,
+            "@SUCURSAL", codSucursal, "@DECIMALES", decimales, "@CODIGO", codigo).Tables(0)
         lineas.Columns.Remove("EMPRESA")
         Return Etiquetas("Etiqueta", lineas, desSucursal)
     End Function

@@ -243,6 +243,20 @@ Partial Public Class Informes
         Return ImpOrdenProduccion("ORDENPRODCOCINADO", "ORDENPRODCOCINADODET", "ORDENPRODCOCINADOMP", "CODORDENPROD", "CODPRODUCTOMP", codOrden, decimales)
     End Function
 
+    ''' <summary>The production order (codOrden) of the screen Orden de Producción as its printout reads it, under the session's company.</summary>
+    Public Function ImpOrdenProduccion(ByVal xsd As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codOrden As Long, ByVal decimales As Integer) As DataSet
+        Return ImpOrdenProduccion("ORDENPRODUCCION", "ORDENPRODUCCIONDETALLE", "ORDENPRODUCCIONMATERIAPRIMA", "CODORDENPRODUCCION", "CODPRODUCTOMATERIAPRIMA", codOrden, decimales)
+    End Function
+
+    ''' <summary>
+    ''' The labels of a production order's products, a label a unit made, as the labels of a purchase
+    ''' (ImpEtiquetasCompras): each with the product's lowest sale price of the branch.
+    ''' </summary>
+    Public Function ImpEtiquetas(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long,
+                                 ByVal decimales As Integer, ByVal desSucursal As String, ByVal codOrden As Long) As DataSet
+        Return EtiquetasLineas("ORDENPRODUCCIONDETALLE", "CODLINEA", "CANTIDAD", "CODORDENPRODUCCION", codOrden, codSucursal, decimales, desSucursal)
+    End Function
+
     ''' <summary>
     ''' A production order of the table given (its lines in the table detalle, its raw materials in
     ''' the table materiaPrima, both joined on the order's key column clave, the raw material's product

@@ -449,7 +449,7 @@ Partial Public Class OrdenProduccion
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If TextBox1.Text.Length > 0 Then
-            ImprimirEtiquetas()
+            PrintReportEtiquetas()
         Else
             Mensaje("No puede imprimir si no eligio un comprobante!!")
         End If
