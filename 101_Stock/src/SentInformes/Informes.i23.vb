@@ -243,9 +243,14 @@ Partial Public Class Informes
         Return ImpOrdenProduccion("ORDENPRODCOCINADO", "ORDENPRODCOCINADODET", "ORDENPRODCOCINADOMP", "CODORDENPROD", "CODPRODUCTOMP", codOrden, decimales)
     End Function
 
-    ''' <summary>The production order (codOrden) of the screen Orden de Producción as its printout reads it, under the session's company.</summary>
-    Public Function ImpOrdenProduccion(ByVal xsd As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codOrden As Long, ByVal decimales As Integer) As DataSet
+    ''' <summary>The production order (codOrden, ORDENPRODUCCION) as its printout reads it, as the pasta order's (ImpOrdenProduccionPasta).</summary>
+    Public Function ImpOrdenProduccion(ByVal codOrden As Long, ByVal decimales As Integer) As DataSet
         Return ImpOrdenProduccion("ORDENPRODUCCION", "ORDENPRODUCCIONDETALLE", "ORDENPRODUCCIONMATERIAPRIMA", "CODORDENPRODUCCION", "CODPRODUCTOMATERIAPRIMA", codOrden, decimales)
+    End Function
+
+    ''' <summary>The same, as the screen Orden de Producción asks for it, under the session's company.</summary>
+    Public Function ImpOrdenProduccion(ByVal xsd As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codOrden As Long, ByVal decimales As Integer) As DataSet
+        Return ImpOrdenProduccion(codOrden, decimales)
     End Function
 
     ''' <summary>

@@ -2,6 +2,20 @@ Namespace Stock
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Maquina2
 
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox10 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox11 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox12 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox13 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtMoneda6 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda7 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda8 As TxtMoneda.TxtMoneda
+    Friend WithEvents TxtMoneda9 As TxtMoneda.TxtMoneda
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+
     Private components As System.ComponentModel.IContainer
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
@@ -40,6 +54,19 @@ Partial Class Maquina2
         Me.TxtMoneda2 = New TxtMoneda.TxtMoneda(Me.components)
         Me.Volcar1 = New System.Windows.Forms.PictureBox()
         Me.Volcar2 = New System.Windows.Forms.PictureBox()
+        Me.TextBox1 = New System.Windows.Forms.TextBox()
+        Me.TextBox10 = New System.Windows.Forms.TextBox()
+        Me.TextBox11 = New System.Windows.Forms.TextBox()
+        Me.TextBox12 = New System.Windows.Forms.TextBox()
+        Me.TextBox13 = New System.Windows.Forms.TextBox()
+        Me.TxtMoneda6 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda7 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda8 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.TxtMoneda9 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.Label11 = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '
         'WinPopup1
@@ -292,9 +319,113 @@ Partial Class Maquina2
         Me.dgProductos.Size = New System.Drawing.Size(770, 160)
         Me.dgProductos.TabIndex = 33
         '
+        'TextBox1
+        '
+        Me.TextBox1.Location = New System.Drawing.Point(12, 518)
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(120, 22)
+        Me.TextBox1.TabIndex = 40
+        '
+        'TextBox10
+        '
+        Me.TextBox10.Location = New System.Drawing.Point(142, 518)
+        Me.TextBox10.Name = "TextBox10"
+        Me.TextBox10.Size = New System.Drawing.Size(120, 22)
+        Me.TextBox10.TabIndex = 41
+        '
+        'TextBox11
+        '
+        Me.TextBox11.Location = New System.Drawing.Point(272, 518)
+        Me.TextBox11.Name = "TextBox11"
+        Me.TextBox11.Size = New System.Drawing.Size(120, 22)
+        Me.TextBox11.TabIndex = 42
+        '
+        'TextBox12
+        '
+        Me.TextBox12.Location = New System.Drawing.Point(402, 518)
+        Me.TextBox12.Name = "TextBox12"
+        Me.TextBox12.Size = New System.Drawing.Size(120, 22)
+        Me.TextBox12.TabIndex = 43
+        '
+        'TextBox13
+        '
+        Me.TextBox13.Location = New System.Drawing.Point(532, 518)
+        Me.TextBox13.Name = "TextBox13"
+        Me.TextBox13.Size = New System.Drawing.Size(120, 22)
+        Me.TextBox13.TabIndex = 44
+        '
+        'TxtMoneda6
+        '
+        Me.TxtMoneda6.Location = New System.Drawing.Point(662, 518)
+        Me.TxtMoneda6.Name = "TxtMoneda6"
+        Me.TxtMoneda6.Size = New System.Drawing.Size(120, 22)
+        Me.TxtMoneda6.TabIndex = 45
+        '
+        'TxtMoneda7
+        '
+        Me.TxtMoneda7.Location = New System.Drawing.Point(12, 546)
+        Me.TxtMoneda7.Name = "TxtMoneda7"
+        Me.TxtMoneda7.Size = New System.Drawing.Size(120, 22)
+        Me.TxtMoneda7.TabIndex = 46
+        '
+        'TxtMoneda8
+        '
+        Me.TxtMoneda8.Location = New System.Drawing.Point(142, 546)
+        Me.TxtMoneda8.Name = "TxtMoneda8"
+        Me.TxtMoneda8.Size = New System.Drawing.Size(120, 22)
+        Me.TxtMoneda8.TabIndex = 47
+        '
+        'TxtMoneda9
+        '
+        Me.TxtMoneda9.Location = New System.Drawing.Point(272, 546)
+        Me.TxtMoneda9.Name = "TxtMoneda9"
+        Me.TxtMoneda9.Size = New System.Drawing.Size(120, 22)
+        Me.TxtMoneda9.TabIndex = 48
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(402, 546)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(120, 22)
+        Me.Label2.TabIndex = 49
+        '
+        'Label4
+        '
+        Me.Label4.Location = New System.Drawing.Point(532, 546)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(120, 22)
+        Me.Label4.TabIndex = 50
+        '
+        'Label7
+        '
+        Me.Label7.Location = New System.Drawing.Point(662, 546)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(120, 22)
+        Me.Label7.TabIndex = 51
+        '
+        'Label11
+        '
+        Me.Label11.Location = New System.Drawing.Point(12, 574)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(120, 22)
+        Me.Label11.TabIndex = 52
+        '
         'maquina2
         '
-        Me.ClientSize = New System.Drawing.Size(792, 524)
+        Me.ClientSize = New System.Drawing.Size(792, 602)
+        Me.Controls.Add(Me.TextBox1)
+        Me.Controls.Add(Me.TextBox10)
+        Me.Controls.Add(Me.TextBox11)
+        Me.Controls.Add(Me.TextBox12)
+        Me.Controls.Add(Me.TextBox13)
+        Me.Controls.Add(Me.TxtMoneda6)
+        Me.Controls.Add(Me.TxtMoneda7)
+        Me.Controls.Add(Me.TxtMoneda8)
+        Me.Controls.Add(Me.TxtMoneda9)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.Label11)
         Me.Controls.Add(Me.WinPopup1)
         Me.Controls.Add(Me.TextBox6)
         Me.Controls.Add(Me.Label15)
