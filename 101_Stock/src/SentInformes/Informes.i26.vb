@@ -1100,5 +1100,43 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Comisiones por cobros "
+
+    ''' <summary>
+    ''' Comisión por Cobros, by form of payment: for each seller (VN) of condicionVendedor, what the
+    ''' receipts of the dates applied to its invoices by the receipt's form of payment, and its
+    ''' commission at the seller's percentage.
+    ''' </summary>
+    Public Function InfComisionResumenFormaPago(ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal decimales As Integer,
+                                                ByVal condicionVendedor As String) As DataSet
+        Return LlenarInforme("ComisionResumenFp", "SELECT NUMVENDEDOR, DESVENDEDOR, FORMAPAGO, PORCOMISION, SUM(IMPORTE) AS COBRADO, " &
+            "ROUND(SUM(IMPORTE) * PORCOMISION / 100, @DECIMALES) AS COMISION, @DESEMPRESA AS EMPRESA FROM (SELECT VN.NUMVENDEDOR, RTRIM(VN.DESVENDEDOR) AS DESVENDEDOR, " &
+            "ISNULL(VN.PORCOMISION, 0) AS PORCOMISION, ISNULL((SELECT RTRIM(TF.DESFORCOBRO) FROM TIPOFORMACOBRO TF WHERE TF.CODFORCOBRO = CB.CODFORCOBRO), '') AS FORMAPAGO, " &
+            "FA.IMPORTE " & Cobros() & condicionVendedor & ") X GROUP BY NUMVENDEDOR, DESVENDEDOR, FORMAPAGO, PORCOMISION ORDER BY NUMVENDEDOR, FORMAPAGO",
+            "@CODEMPRESA", codEmpresa, "@DESEMPRESA", desEmpresa, "@DECIMALES", decimales, "@DESDE", Fecha(fechaDesde), "@HASTA", Fecha(fechaHasta),
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+    ''' <summary>
+    ''' Comparativo de Comisión (Cobranzas por Vendedor y Venta): for each seller (VN) of
+    ''' condicionVendedor, what it sold in the dates and what the receipts of the dates applied to its
+    ''' invoices, and its commission on each at its percentage.
+    ''' </summary>
+    Public Function infComparativoComision(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                           ByVal condicionVendedor As String) As DataSet
+        Return LlenarInforme("ComparativoComision", "SELECT RTRIM(VN.NUMVENDEDOR) AS NUMVENDEDOR, RTRIM(VN.DESVENDEDOR) AS DESVENDEDOR, ISNULL(VN.PORCOMISION, 0) AS PORCOMISION, " &
+            "VENDIDO, COBRADO, ROUND(VENDIDO * ISNULL(VN.PORCOMISION, 0) / 100, 0) AS COMISIONVENTA, ROUND(COBRADO * ISNULL(VN.PORCOMISION, 0) / 100, 0) AS COMISIONCOBRO FROM (" &
+            "SELECT VN.CODVENDEDOR, ISNULL((SELECT SUM(V.TOTALVENTA) FROM VENTAS V WHERE V.CODVENDEDOR = VN.CODVENDEDOR AND ISNULL(V.ESTADO, 0) <> 5 " &
+            "AND V.FECHAVENTA >= @DESDE AND V.FECHAVENTA < DATEADD(DAY, 1, @HASTA)), 0) AS VENDIDO, ISNULL((SELECT SUM(FA.IMPORTE) FROM COBRANZAS CB " &
+            "INNER JOIN FACTURAAFECTADA FA ON FA.CODCOBRANZA = CB.CODCOBRANZA INNER JOIN VENTAS V ON V.CODVENTA = FA.CODVENTA WHERE V.CODVENDEDOR = VN.CODVENDEDOR " &
+            "AND CB.FECHACOBRO >= @DESDE AND CB.FECHACOBRO < DATEADD(DAY, 1, @HASTA)), 0) AS COBRADO FROM VENDEDOR VN WHERE VN.CODEMPRESA = @EMPRESA " & condicionVendedor &
+            ") X INNER JOIN VENDEDOR VN ON VN.CODVENDEDOR = X.CODVENDEDOR WHERE VENDIDO <> 0 OR COBRADO <> 0 ORDER BY NUMVENDEDOR",
+            "@DESDE", Fecha(fechaDesde), "@HASTA", Fecha(fechaHasta), "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta,
+            "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
