@@ -1138,5 +1138,72 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Productos y componentes "
+
+    ''' <summary>
+    ''' Control de Productos/Componentes: the products (P) of the codes of condiciones that have a
+    ''' recipe (PRODUCCIONRECETA) with, in detail (detalle 1), each component (C) and its quantity,
+    ''' or (2) a row a product with how many components it has.
+    ''' </summary>
+    Public Function infControlProdComponentes(ByVal desde As String, ByVal hasta As String, ByVal condiciones As String, ByVal detalle As Long) As DataSet
+        Dim desdeReceta As String = "FROM PRODUCTOS P INNER JOIN PRODUCCIONRECETA RE ON RE.CODPRODUCTO = P.CODPRODUCTO INNER JOIN PRODUCCIONRECETADET D ON D.CODRECETA = RE.CODRECETA " &
+            "INNER JOIN PRODUCTOS C ON C.CODPRODUCTO = D.CODPRODUCTO WHERE P.CODEMPRESA = @EMPRESA " & condiciones
+        Dim consulta As String
+        If detalle = 1 Then
+            consulta = "SELECT RTRIM(P.CODIGOORIGINAL) AS CODIGOORIGINAL, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, RTRIM(RE.NUMRECETA) AS NUMRECETA, " &
+                "RTRIM(C.CODIGOORIGINAL) AS CODIGOCOMPONENTE, RTRIM(C.DESPRODUCTO) AS DESCOMPONENTE, ISNULL(D.CANTIDAD, 0) AS CANTIDAD " & desdeReceta &
+                " ORDER BY CODIGOORIGINAL, NUMRECETA, CODIGOCOMPONENTE"
+        Else
+            consulta = "SELECT RTRIM(P.CODIGOORIGINAL) AS CODIGOORIGINAL, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, COUNT(*) AS COMPONENTES " & desdeReceta &
+                " GROUP BY P.CODIGOORIGINAL, P.DESPRODUCTO ORDER BY CODIGOORIGINAL"
+        End If
+        Return LlenarInforme("ControlProdComponentes", consulta, "DESDE", desde, "HASTA", hasta, "DETALLE", detalle)
+    End Function
+
+#End Region
+
+#Region " Control de documentos "
+
+    ''' <summary>
+    ''' Control de Documentos: the sales (V) of the branches (S), dates, numbers, voucher types (TC),
+    ''' sellers (VE) and customers' segments (RP) of condiciones, each with its total, what is owed
+    ''' of it and whether it was voided (ESTADO 1); conSaldo keeps those with a balance, anulados
+    ''' the voided ones.
+    ''' </summary>
+    Public Function infControlDocumentos(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                         ByVal condiciones As String, ByVal conSaldo As Boolean, ByVal anulados As Boolean) As DataSet
+        Return LlenarInforme("ControlDocumentos", "SELECT * FROM (SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
+            "ISNULL(RTRIM(TC.DESCOMPROBANTE), '') AS DESCOMPROBANTE, RTRIM(V.NUMVENTA) AS NUMVENTA, V.FECHAVENTA AS FECHAORDEN, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, " &
+            "LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, ISNULL(RTRIM(VE.DESVENDEDOR), '') AS DESVENDEDOR, ISNULL(V.TOTALVENTA, 0) AS TOTAL, " &
+            "ISNULL((SELECT SUM(FC.SALDOCUOTA) FROM FACTURACOBRAR FC WHERE FC.CODVENTA = V.CODVENTA), 0) AS SALDO, " &
+            "CASE ISNULL(V.ESTADO, 0) WHEN 1 THEN 'ANULADO' ELSE '' END AS ESTADO FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = V.CODVENDEDOR " &
+            "LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE LEFT JOIN RUBROCLIENTE RP ON RP.CODRUBROCLIENTE = CL.CODRUBROCLIENTE " &
+            "WHERE V.CODEMPRESA = @EMPRESA " & If(anulados, "AND V.ESTADO = 1 ", "") & condiciones & ") X " & If(conSaldo, "WHERE SALDO > 0 ", "") &
+            "ORDER BY NUMSUCURSAL, FECHAORDEN, NUMVENTA",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Movimientos extraordinarios "
+
+    ''' <summary>
+    ''' Movimientos Extraordinarios: the stock movements outside purchases and sales, the adjustments
+    ''' (A) of the branches (S) of the company, a row a product, with their voucher, quantity and cost;
+    ''' in the order of orden (the screen's columns), else by branch and voucher.
+    ''' </summary>
+    Public Function infMovimientosExtraordinarios(ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return LlenarInforme("MovimientosExtraordinarios", "SELECT * FROM (SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
+            "RTRIM(A.NUMAJUSTE) AS NROCOMPROBANTE, ISNULL(RTRIM(TC.DESCOMPROBANTE), '') AS TIPOCOMPROBANTE, CONVERT(VARCHAR(10), A.FECHAAJUSTE, 103) AS FECHA, " &
+            "RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DETALLE, ISNULL(D.CANTIDADAJUSTE, 0) AS CANTIDAD, " &
+            "ISNULL(D.CANTIDADAJUSTE, 0) * ISNULL(D.COSTOPROMEDIO, 0) AS TOTALMOVIMIENTO FROM AJUSTE A INNER JOIN AJUSTEDETALLE D ON D.CODAJUSTE = A.CODAJUSTE " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = A.CODSUCURSAL " &
+            "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = A.CODCOMPROBANTE WHERE A.CODEMPRESA = @EMPRESA " & condiciones & ") X" &
+            Ordenado("NUMSUCURSAL, NROCOMPROBANTE", orden))
+    End Function
+
+#End Region
+
 End Class
 End Namespace
