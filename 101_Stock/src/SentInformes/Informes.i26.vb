@@ -1205,5 +1205,49 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Comisión de profesionales "
+
+    ''' <summary>
+    ''' Comisión de Profesionales: the sales (V) of the dates of condiciones that name a professional
+    ''' (CP, the customer CODCLIENTEPROFESIONAL), with the professional's commission at the sale's
+    ''' percentage (COMISIONPROFESIONAL); by professional, then in the screen's order.
+    ''' </summary>
+    Public Function infComisionProfesionales(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                             ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return LlenarInforme("ComisionProfesionales", "SELECT * FROM (SELECT RTRIM(CP.NUMCLIENTE) AS NUMPROFESIONAL, " &
+            "LTRIM(RTRIM(ISNULL(CP.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CP.NOMBRE, ''))) AS PROFESIONAL, ISNULL(RTRIM(TC.NUMTIPOCOMPRO), '') AS NUMTIPOCOMPROORDEN, " &
+            "RTRIM(V.NUMVENTA) AS NUMVENTA, V.FECHAVENTA AS FECHAVENTAORDEN, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, RTRIM(CL.NUMCLIENTE) AS NUMCLIENTEORDEN, " &
+            "LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, ISNULL(V.TOTALVENTA, 0) AS TOTALVENTA, " &
+            "ISNULL(V.COMISIONPROFESIONAL, 0) AS PORCENTAJE, ROUND(ISNULL(V.TOTALVENTA, 0) * ISNULL(V.COMISIONPROFESIONAL, 0) / 100, 0) AS COMISION " &
+            "FROM VENTAS V INNER JOIN CLIENTES CP ON CP.CODCLIENTE = V.CODCLIENTEPROFESIONAL LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE " &
+            "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 1 " & condiciones & ") X" &
+            Ordenado("NUMPROFESIONAL", orden), "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Productos bonificados "
+
+    ''' <summary>
+    ''' Productos Bonificados: the lines (VD) of the sales (V) of the branches (S), customers (CLI,
+    ''' route R), products (PRO, supplier P), sellers (VEN) and dates of condiciones that carry a
+    ''' discount (condiciones: 100% given, or a part granted), with what the discount took.
+    ''' </summary>
+    Public Function infRangoBonificados(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                        ByVal condiciones As String, ByVal titulo As String) As DataSet
+        Return LlenarInforme("Bonificados", "SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(V.NUMVENTA) AS NUMVENTA, " &
+            "CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, RTRIM(CLI.NUMCLIENTE) AS NUMCLIENTE, LTRIM(RTRIM(ISNULL(CLI.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CLI.NOMBRE, ''))) AS CLIENTE, " &
+            "ISNULL(RTRIM(VEN.DESVENDEDOR), '') AS DESVENDEDOR, RTRIM(PRO.CODIGOBARRA) AS CODIGOBARRA, RTRIM(PRO.DESPRODUCTO) AS DESPRODUCTO, ISNULL(VD.CANTIDADVENTA, 0) AS CANTIDAD, " &
+            "ISNULL(VD.PRECIOVENTABRUTO, 0) AS PRECIO, ISNULL(VD.[DESC], 0) AS DESCUENTO, " &
+            "ROUND(ISNULL(VD.CANTIDADVENTA, 0) * ISNULL(VD.PRECIOVENTABRUTO, 0) * ISNULL(VD.[DESC], 0) / 100, 0) AS BONIFICADO " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE VD ON VD.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS PRO ON PRO.CODPRODUCTO = VD.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN CLIENTES CLI ON CLI.CODCLIENTE = V.CODCLIENTE LEFT JOIN RUTAS R ON R.CODRUTA = CLI.CODRUTA " &
+            "LEFT JOIN PROVEEDOR P ON P.CODPROVEEDOR = PRO.CODPROVEEDOR LEFT JOIN VENDEDOR VEN ON VEN.CODVENDEDOR = V.CODVENDEDOR " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 1 " & condiciones & " ORDER BY NUMSUCURSAL, V.FECHAVENTA, NUMVENTA, VD.LINEANUMERO",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "TITULO", titulo)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
