@@ -15,7 +15,7 @@ Partial Public Class VentasMinoristas2
 #Region " Windows Form Designer generated code "
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
 		Me.components = New System.ComponentModel.Container()
-		Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(VentasMinoristas))
+		Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(VentasMinoristas2))
 		Me.TextBox1 = New System.Windows.Forms.TextBox()
 		Me.Label2 = New System.Windows.Forms.Label()
 		Me.Label3 = New System.Windows.Forms.Label()

@@ -162,7 +162,7 @@ Partial Public Class VentasMinoristas2
     Private Sub OrdenPrioridad()
         Try
             Dim dtPrioridad As New DataTable
-            dtPrioridad = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
+            dtPrioridad = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo).Tables(0)
             ' With no rows, Rows(0) throws and the error is swallowed. Tag keeps its prior value,
             ' and a Tag never set compares equal to 0 below.
             TextBox14.Tag = dtPrioridad.Rows(0).Item("CODPRIORIDAD")
