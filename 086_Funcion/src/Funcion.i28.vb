@@ -10,4 +10,13 @@ Partial Public Class Funcion
                                 "@SUCURSAL", codSucursal, "@CLIENTE", codCliente, "@NUMERO", If(numVenta, "").Trim).Rows.Count > 0
     End Function
 
+    ''' <summary>Runs the delivery note's voiding (the statement given); False when it fails.</summary>
+    Public Function AnularRemision(ByVal consulta As String) As Boolean
+        Try
+            Return ExecuteNonQuery(consulta) > 0
+        Catch ex As System.Data.SqlClient.SqlException
+            Return False
+        End Try
+    End Function
+
 End Class

@@ -11,16 +11,7 @@ Partial Public Class Informes
     ''' </summary>
     Public Function ImpFactura2(ByVal codVenta As Long, ByVal canDecimales As Integer, ByVal letras As String, ByVal original As Boolean, ByVal copia As Integer) As DataSet
         Dim codEmpresa As Long = CLng(Val(Escalar("SELECT CODEMPRESA FROM VENTAS WHERE CODVENTA = @CODIGO", codVenta)))
-        Dim codSucursal As Long = CLng(Val(Escalar("SELECT CODSUCURSAL FROM VENTAS WHERE CODVENTA = @CODIGO", codVenta)))
-        Dim desSucursal As String = Escalar("SELECT RTRIM(DESSUCURSAL) FROM SUCURSAL WHERE CODSUCURSAL = @CODIGO", codSucursal)
-        Dim ds As DataSet = ImpfacturaautoimpresorDE(Esquema(), codEmpresa, Empresa(codEmpresa), codSucursal, desSucursal, codVenta, canDecimales,
-                                                     copia:=If(original, "ORIGINAL", "COPIA " & copia))
-        Dim cabecera As DataTable = ds.Tables("Cabecera")
-        If Not cabecera.Columns.Contains("LETRAS") Then cabecera.Columns.Add("LETRAS", GetType(String))
-        For Each fila As DataRow In cabecera.Rows
-            fila("LETRAS") = If(letras, "")
-        Next
-        Return ds
+        Return FacturaConCampos(Esquema(), codEmpresa, codVenta, canDecimales, If(original, "ORIGINAL", "COPIA " & copia), "LETRAS", letras)
     End Function
 
     ''' <summary>
@@ -42,19 +33,47 @@ Partial Public Class Informes
     ''' </summary>
     Public Function Impfactura(ByVal esquema As String, ByVal codVenta As Long, ByVal canDecimales As Integer, ByVal codEmpresa As Long, ByVal codClienteMaq As String,
                                ByVal descMaq As String, ByVal serieMaq As String, ByVal codBarraMaq As String, ByVal caracteristica As String) As DataSet
+        Return FacturaConCampos(esquema, codEmpresa, codVenta, canDecimales, "", "MAQCLIENTE", codClienteMaq, "MAQDESCRIPCION", descMaq, "MAQSERIE", serieMaq,
+                                "MAQCODBARRA", codBarraMaq, "CARACTERISTICA", caracteristica)
+    End Function
+
+    ''' <summary>
+    ''' The sale's invoice (impfacturaultimo350 and its Copia layout) with the company's name and RUC
+    ''' that the screen prints on it and its three promotions' texts, in the header's EMPRESAAPLI,
+    ''' RUCAPLI, PROMO1, PROMO2 and PROMO3.
+    ''' </summary>
+    Public Function ImpfacturaCopia(ByVal esquema As String, ByVal codVenta As Long, ByVal canDecimales As Integer, ByVal codEmpresa As Long, ByVal empresaAplicacion As String,
+                                    ByVal rucAplicacion As String, ByVal promo1 As String, ByVal promo2 As String, ByVal promo3 As String) As DataSet
+        Return FacturaConCampos(esquema, codEmpresa, codVenta, canDecimales, "", "EMPRESAAPLI", empresaAplicacion, "RUCAPLI", rucAplicacion, "PROMO1", promo1,
+                                "PROMO2", promo2, "PROMO3", promo3)
+    End Function
+
+    ''' <summary>
+    ''' The sale's invoice as ImpfacturaautoimpresorDE lays it out for the company and branch of the
+    ''' sale, with the copy's text and the header's further columns given as (name, text) pairs.
+    ''' </summary>
+    Private Function FacturaConCampos(ByVal esquema As String, ByVal codEmpresa As Long, ByVal codVenta As Long, ByVal canDecimales As Integer, ByVal copia As String,
+                                      ByVal ParamArray campos() As String) As DataSet
         Dim codSucursal As Long = CLng(Val(Escalar("SELECT CODSUCURSAL FROM VENTAS WHERE CODVENTA = @CODIGO", codVenta)))
         Dim desSucursal As String = Escalar("SELECT RTRIM(DESSUCURSAL) FROM SUCURSAL WHERE CODSUCURSAL = @CODIGO", codSucursal)
-        Dim ds As DataSet = ImpfacturaautoimpresorDE(esquema, codEmpresa, Empresa(codEmpresa), codSucursal, desSucursal, codVenta, canDecimales)
+        Dim ds As DataSet = ImpfacturaautoimpresorDE(esquema, codEmpresa, Empresa(codEmpresa), codSucursal, desSucursal, codVenta, canDecimales, copia:=copia)
         Dim cabecera As DataTable = ds.Tables("Cabecera")
-        Dim maquina() As String = {codClienteMaq, descMaq, serieMaq, codBarraMaq, caracteristica}
-        Dim columnas() As String = {"MAQCLIENTE", "MAQDESCRIPCION", "MAQSERIE", "MAQCODBARRA", "CARACTERISTICA"}
-        For i As Integer = 0 To columnas.Length - 1
-            If Not cabecera.Columns.Contains(columnas(i)) Then cabecera.Columns.Add(columnas(i), GetType(String))
+        For i As Integer = 0 To campos.Length - 2 Step 2
+            If Not cabecera.Columns.Contains(campos(i)) Then cabecera.Columns.Add(campos(i), GetType(String))
             For Each fila As DataRow In cabecera.Rows
-                fila(columnas(i)) = If(maquina(i), "")
+                fila(campos(i)) = If(campos(i + 1), "")
             Next
         Next
         Return ds
+    End Function
+
+    ''' <summary>The printed electronic delivery note of a sale (impNotaRemisionElectronica): ImpEntregaMercaderiaElectronico's note of that code, of a sale.</summary>
+    Public Function ImpEntregaMercaderiaElectronicoRemision(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal numRemision As String,
+                                                            ByVal numComprobante As String, ByVal codComprobante As Object, ByVal fecha As String, ByVal timbrado As String,
+                                                            ByVal habilitacion As String, ByVal inicioVigencia As String, ByVal finVigencia As String, ByVal copia As String,
+                                                            ByVal codRemision As Long, ByVal sucursalTimbrado As String, ByVal puntoExpedicion As String, ByVal codSucursal As Long) As DataSet
+        Return ImpEntregaMercaderiaElectronico(esquema, codEmpresa, desEmpresa, numRemision, numComprobante, codComprobante, fecha, timbrado, habilitacion, inicioVigencia,
+                                               finVigencia, copia, codRemision, sucursalTimbrado, puntoExpedicion, codSucursal, 1)
     End Function
 
     ''' <summary>The internal accounting invoice of the sale (impFacturaElectronicaContabilidad), as ImpfacturaautoimpresorDE lays out the sale.</summary>

@@ -381,7 +381,7 @@ Partial Public Class VentasPunto
 
     End Sub
 
-    Private Sub VentasPunto_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VentasPunto_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Each container is wired separately because AsignarEventos does not recurse.
         AsignarEventos(Me)
         AsignarEventos(GroupBox1)

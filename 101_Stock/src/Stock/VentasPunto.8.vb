@@ -554,7 +554,7 @@ Partial Public Class VentasPunto
             ' into 0 for the lookup.
             TextBox12.DataBindings.Add(New Binding("Text", ds, "Table.CODIVA"))
 
-            Dsiva = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text), Principal.EmpCodigo)
+            Dsiva = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), Principal.EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", Dsiva, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", Dsiva, "Table.COHEFICIENTE"))
 

@@ -1,9 +1,9 @@
 -- i28: what the point-of-sale screens' sale writes and reads (SentVentasPunto.VentasPunto.Insertar, DsRecorrerDescripcion):
--- the sale's cash register, courtesy, manager and commissions, transaction type and timbrado's start, the change of its cash entry and the credit notes it takes.
+-- the sale's cash register, courtesy, manager and commissions, transaction type, timbrado's start and carrier, the change of its cash entry, the credit notes it takes and the seller's commission rate.
 CREATE TABLE VENTAS (
     CODVENTA NUMERIC(18,0) NOT NULL,
     NUMCAJA NUMERIC(18,0), GENTILEZA INT, CODENCARGADO NUMERIC(18,0), PORCCOMIENC NUMERIC(18,5), PORCCOMIVEN NUMERIC(18,5),
-    CODTIPOTRANSACCION NUMERIC(18,0), INICIOVALIDEZTIMBRADO DATETIME
+    CODTIPOTRANSACCION NUMERIC(18,0), INICIOVALIDEZTIMBRADO DATETIME, CODVEHICULO NUMERIC(18,0), TRANSPORTISTA VARCHAR(200), RUCTRANSPORTISTA VARCHAR(50)
 )
 GO
 CREATE TABLE CAJAINGRESOS (
@@ -15,5 +15,10 @@ CREATE TABLE CAJANOTACREDITO (
     CODINGRESO NUMERIC(18,0),
     CODFORMACOBRO INT, CODCOMPROBANTE NUMERIC(18,0), NUMNOTACREDITO VARCHAR(50), IMPORTE NUMERIC(18,2), ESTADO INT, CODMONEDA NUMERIC(18,0),
     COTIZACION1 NUMERIC(18,5), COTIZACION2 NUMERIC(18,5)
+)
+GO
+CREATE TABLE VENDEDOR (
+    CODVENDEDOR NUMERIC(18,0) NOT NULL,
+    PORCENCOMI NUMERIC(18,5)
 )
 GO
