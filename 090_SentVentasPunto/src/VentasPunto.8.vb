@@ -428,7 +428,7 @@ Partial Public Class VentasPunto
         sql = ""
 
         sql = "SELECT FC.CODFORMACOBRO AS CODFORMACOBRO, " & _
-                    "FC.CODFORMACOBRO AS CODFORCOBRO, " & _
+                    "FC.CODFORCOBRO AS CODFORCOBRO, " & _
                     "RTRIM(TF.NUMFORCOBRO) AS NUMFORCOBRO, " & _
                     "FC.CODMONEDA AS CODMONEDA, " & _
                     "RTRIM(M.NUMMONEDA) AS MONEDA, " & _

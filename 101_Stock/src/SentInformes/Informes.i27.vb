@@ -48,5 +48,37 @@ Partial Public Class Informes
         Return datos
     End Function
 
+    ''' <summary>
+    ''' The sale's invoice of the telephone stores (Ventas_modifica): a row a line (barcode,
+    ''' description, quantity, price, VAT rate, amount, rounded to canDecimales) under the sale's
+    ''' number, date and customer, and the units each line sold (SERIES): the equipment's ESN and the
+    ''' SIM cards' numbers on lines of those product lines, the TPY ranges on card lines but the
+    ''' express top-up product's.
+    ''' </summary>
+    Public Function ImpfacturaConcel(ByVal codVenta As Object, ByVal canDecimales As Integer, ByVal tarjetas As String, ByVal simcard As String, ByVal esn As String,
+                                     ByVal cargaExpres As String) As ArrayList
+        Dim lineas As DataTable = LlenarInforme("Factura", "SELECT RTRIM(V.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, RTRIM(C.NUMCLIENTE) AS NUMCLIENTE, " &
+            "LTRIM(RTRIM(ISNULL(C.APELLIDO, '')) + ' ' + RTRIM(ISNULL(C.NOMBRE, ''))) AS CLIENTE, RTRIM(ISNULL(C.RUC, '')) AS RUC, D.CODPRODUCTO, P.CODLINEA, " &
+            "RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, D.CANTIDADVENTA AS CANTIDAD, ROUND(D.PRECIOVENTABRUTO, @DECIMALES) AS PRECIO, " &
+            "D.IVA, ROUND(D.CANTIDADVENTA * D.PRECIOVENTABRUTO, @DECIMALES) AS IMPORTE FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO LEFT JOIN CLIENTES C ON C.CODCLIENTE = V.CODCLIENTE WHERE V.CODVENTA = @VENTA ORDER BY D.LINEANUMERO",
+            "@VENTA", Val(codVenta & ""), "@DECIMALES", canDecimales).Tables(0)
+        lineas.Columns.Add("SERIES", GetType(String))
+        For Each fila As DataRow In lineas.Rows
+            Dim linea As Double = Val(fila("CODLINEA") & ""), producto As Double = Val(fila("CODPRODUCTO") & "")
+            Dim consulta As String = ""
+            If linea = Val(esn) Then
+                consulta = "SELECT RTRIM(ESN) FROM EQUIPOSSTOCK WHERE CODVENTA = @VENTA AND CODPRODUCTO = @PRODUCTO ORDER BY ESN"
+            ElseIf linea = Val(simcard) Then
+                consulta = "SELECT RTRIM(NUMSINCARD) FROM SIMCCARDSTOCK WHERE CODVENTA = @VENTA AND CODPRODUCTO = @PRODUCTO ORDER BY NUMSINCARD"
+            ElseIf linea = Val(tarjetas) AndAlso producto <> Val(cargaExpres) Then
+                consulta = "SELECT MIN(RTRIM(NUMPTY)) + ' - ' + MAX(RTRIM(NUMPTY)) FROM TPYSTOCK WHERE CODVENTA = @VENTA AND CODPRODUCTO = @PRODUCTO HAVING COUNT(*) > 0"
+            End If
+            If consulta = "" Then Continue For
+            fila("SERIES") = String.Join(", ", LlenarInforme("Series", consulta, "@VENTA", Val(codVenta & ""), "@PRODUCTO", producto).Tables(0).Rows.Cast(Of DataRow).Select(Function(s) s(0) & ""))
+        Next
+        Return New ArrayList(lineas.DefaultView)
+    End Function
+
 End Class
 End Namespace

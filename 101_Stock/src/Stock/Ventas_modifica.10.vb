@@ -168,7 +168,7 @@ Partial Public Class Ventas_modifica
     Private Sub IvaPredeterminado()
         Try
             Dim ds As New DataSet
-            Dim ds2 As New DataTable
+            Dim ds2 As New DataSet
             TextBox12.DataBindings.Clear()
             Me.TxtMoneda22.DataBindings.Clear()
             Me.TxtMoneda23.DataBindings.Clear()
@@ -176,7 +176,7 @@ Partial Public Class Ventas_modifica
             ' lookup below.
             ds = funcion.Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", EmpCodigo, "PRIORIDAD")
             Me.TextBox12.DataBindings.Add(New Binding("Text", ds, "Table.CODIVA"))
-            ds2 = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text))
+            ds2 = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), EmpCodigo)
             Me.TxtMoneda22.DataBindings.Add(New Binding("Text", ds2, "Table.PORCENTAJEIVA"))
             Me.TxtMoneda23.DataBindings.Add(New Binding("Text", ds2, "Table.COHEFICIENTE"))
             Me.TxtMoneda22.DataBindings.Clear()
@@ -199,7 +199,7 @@ Partial Public Class Ventas_modifica
         Try
             Dim dt As New DataTable
             Me.TextBox14.DataBindings.Clear()
-            dt = (sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo))
+            dt = (sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)).Tables(0)
             Me.TextBox14.DataBindings.Add(New Binding("Tag", dt, "CODPRIORIDAD"))
         Catch
         Finally

@@ -28,7 +28,7 @@ Partial Public Class Ventas_modifica
                 Dim dt As DataTable = New DataTable
                 TextBox9.Tag = IdProducto
                 dt.Rows.Clear()
-                TablaDatos = sentVentas.Productos_Datos(TextBox9.Tag, Principal.EmpCodigo, TextBox17.Tag, Me.TextBox11.Text, Me.TextBox6.Tag, Me.Fecha1.Text)
+                TablaDatos = sentVentas.Productos_Datos(TextBox9.Tag, Principal.EmpCodigo, TextBox17.Tag, Me.TextBox11.Text, Me.TextBox6.Tag).Tables(0)
                 dt = TablaDatos.Copy
                 TablaDatos.Rows.Clear()
 

@@ -160,7 +160,7 @@ Namespace Stock
                         Dim sDescripcion As String
                         sDescripcion = TextBox13.Text
                         informe.ImprimirBoletaVenta(nomImpresora, Val(TextBox1.Text),
-                                    SucCodigo, DesCobrador, CANDECIMALESIMPORTE, EmpCodigo, "0", PuertoTicket, NroTimbrado, FechaValidez, FechaInicioValidez, " ", "")
+                                    SucCodigo, DesCobrador, CANDECIMALESIMPORTE, EmpCodigo, "0", PuertoTicket, NroTimbrado, FechaValidez, FechaValidezInicio, " ", "")
                     ElseIf TipoImpresion = "Factura" Then
                         Impfactura(nomImpresora)
                     End If
@@ -249,7 +249,7 @@ Namespace Stock
         Public Function SugerirPrecio(ByVal CodProducto As Long, ByVal CodSucursal As Long, ByVal CodPrioridad As Long) As Decimal
             Dim CodMoneda As Long
             Dim i As Integer
-            detPrecio = sentVentas.Producto_Precio(CodProducto, EmpCodigo, 0)
+            detPrecio = sentVentas.Producto_Precio(CodProducto, EmpCodigo, 0).Tables(0)
 
             SugerirPrecio = 0
             Dim im As Decimal

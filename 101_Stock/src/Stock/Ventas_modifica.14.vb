@@ -551,7 +551,7 @@ Partial Public Class Ventas_modifica
         MakeTableFormaCobro()
         dtFormaCobro.Rows.Clear()
         Dim dr As SqlDataReader
-        dr = sentVentas.DsRecorrerFormasCobro(funcion.Validar_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & Val(TextBox1.Text) & " --", Val(TextBox1.Text), EmpCodigo))
+        dr = sentVentasPunto.DsRecorrerFormasCobro(funcion.Validar_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & Val(TextBox1.Text) & " --", Val(TextBox1.Text), EmpCodigo))
         Try
             ' The total is rebuilt from zero on every load; the form-level fields set per row are
             ' what MakeDatasetFormaCobro copies into the table.

@@ -206,7 +206,7 @@ Partial Public Class Ventas_modifica
         Dim dr As SqlDataReader
         MakeTableCheque()
         dtCheque.Rows.Clear()
-        dr = sentVentas.DsRecorrerCheque(Principal.funcion.Validar_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & Val(TextBox1.Text) & " --", Val(TextBox1.Text), Principal.EmpCodigo))
+        dr = sentVentasPunto.DsRecorrerCheque(Principal.funcion.Validar_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & Val(TextBox1.Text) & " --", Val(TextBox1.Text), Principal.EmpCodigo))
         Try
             Do While dr.Read
                 ' The stored CODFORMACOBRO becomes the Linea key that ties each cheque to its
@@ -467,7 +467,7 @@ Partial Public Class Ventas_modifica
         MakeTableTarjeta()
         dtTarjeta.Rows.Clear()
 
-        dr = sentVentas.DsRecorrerTarjeta(Principal.funcion.Validar_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & Val(TextBox1.Text) & " --", Val(TextBox1.Text), Principal.EmpCodigo))
+        dr = sentVentasPunto.DsRecorrerTarjeta(Principal.funcion.Validar_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & Val(TextBox1.Text) & " --", Val(TextBox1.Text), Principal.EmpCodigo))
         Try
             Do While dr.Read
                 ' CODFORMACOBRO becomes the Linea key for the card row, as with cheques. Rows are

@@ -97,7 +97,7 @@ Partial Public Class Ventas_modifica
         dtNotaCredito.Rows.Clear()
         ' Loads the credit notes of the income recorded for this sale. Each row's CODFORMACOBRO
         ' becomes the line key.
-        Dim dr As SqlDataReader = sentVentas.DsRecorrerNotaCredito(funcion.Validar_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & Val(TextBox1.Text) & " --", Val(TextBox1.Text), EmpCodigo))
+        Dim dr As SqlDataReader = sentVentasPunto.DsRecorrerNotaCredito(funcion.Validar_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & Val(TextBox1.Text) & " --", Val(TextBox1.Text), EmpCodigo))
         Try
             While dr.Read
                 ' MakeDatasetNotaCredito appends only while modificarNotaCredito is False; if it

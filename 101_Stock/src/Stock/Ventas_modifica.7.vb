@@ -80,7 +80,7 @@ Partial Public Class Ventas_modifica
 
         End If
         'Se envía el código a borrarse
-        sentVentas.eliminar(Val(TextBox1.Text), TextBox17.Tag, detVentas, detCobranza, EmpCodigo, TextBox6.Tag, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TextBox4.Text, TextBox3.Tag, UsuCodigo, Fecha1.FechaCadena, TxtMoneda12.TxtMonedaBase, TextBox2.Tag)
+        sentVentas.eliminar(Val(TextBox1.Text), TextBox17.Tag, detVentas, detCobranza)
 
 
         ' Focus goes back to the modify button after the delete.
@@ -141,7 +141,7 @@ Partial Public Class Ventas_modifica
 
             dtCodigo.Rows.Clear()
 
-            dtCodigo = sentVentas.DsRecorrerCodigo(EmpCodigo, "")
+            dtCodigo = sentVentas.DsRecorrerCodigo(EmpCodigo, "").Tables(0)
 
             AsignarDataBinds()
             CargarDatos = False

@@ -15,7 +15,7 @@ Partial Public Class Ventas_modifica
     Private Sub TextBox36_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox36.GotFocus
         MoverLinea(sender, True)
         If TextBox36.Text.Trim.Length = 0 Then
-            TextBox36.Tag = RetornarPrioridad()
+            TextBox36.Tag = RetornarPrioridad
             TextBox36.Text = funcion.Descripcion_Tabla("NUMPRIORIDAD", "PRECIOPRIORIDAD", "CODPRIORIDAD", TextBox36.Tag, EmpCodigo)
             If TextBox36.Tag = 0 Then
                 TextBox36.Tag = TextBox14.Tag
