@@ -2,30 +2,11 @@ Imports System.Data.SqlClient
 Imports System.Globalization
 
 ''' <summary>
-''' What the sale-change screen (Ventas_modifica) reads and writes of a sale: its header, its
+''' What the sale-change screen (Ventas_modifica) reads and writes of a sale: its header and
 ''' cash collection changed, the serialised units it sold (equipment, SIM and TPY cards), and the
 ''' work order (O.T.) or stock transfer (ACR) that it invoices.
 ''' </summary>
 Partial Public Class Ventas
-
-    ''' <summary>
-    ''' The sale's header as the screen binds it (a sale that stands, ESTADO not 5): customer,
-    ''' voucher, currency, branch, vendor and user with their numbers and names, the totals, and
-    ''' what its cash income collected (IMPORTECOBRO) and gave back (VUELTO).
-    ''' </summary>
-    Public Function DsRecorrerDescripcion(ByVal codigo_de_busqueda As Long) As DataTable
-        Return Leer("SELECT V.CODVENTA, V.CODCLIENTE, RTRIM(C.NUMCLIENTE) AS NUMCLIENTE, LTRIM(RTRIM(ISNULL(C.APELLIDO, '')) + ', ' + RTRIM(ISNULL(C.NOMBRE, ''))) AS NOMBRECLIENTE, " &
-                    "V.CODCOMPROBANTE, RTRIM(TC.NUMTIPOCOMPRO) AS NUMTIPOCOMPRO, RTRIM(TC.DESCOMPROBANTE) AS DESCOMPROBANTE, RTRIM(V.NUMVENTA) AS NUMVENTA, " &
-                    "RTRIM(ISNULL(V.NUMVENTATIMBRADO, '')) AS NUMVENTATIMBRADO, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, V.CODMONEDA, RTRIM(M.NUMMONEDA) AS NUMMONEDA, " &
-                    "RTRIM(M.DESMONEDA) AS DESMONEDA, V.CODSUCURSAL, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, V.CODVENDEDOR, " &
-                    "RTRIM(VD.NUMVENDEDOR) AS NUMVENDEDOR, RTRIM(VD.DESVENDEDOR) AS DESVENDEDOR, RTRIM(U.DESUSUARIO) AS DESUSUARIO, V.COTIZACION1, V.COTIZACION2, " &
-                    "V.TIPOVENTA, V.MODALIDADPAGO, V.DIRENVIO, V.ESTADO, V.PORCENTAJEDESCUENTO, V.TOTALEXENTA, V.TOTALGRAVADA, V.TOTALIVA, V.TOTALDESCUENTO, " &
-                    "ISNULL((SELECT SUM(FC.IMPORTE) FROM CAJAFACTURASCOBRADAS CF INNER JOIN CAJAFORMACOBRO FC ON FC.CODINGRESO = CF.CODINGRESO WHERE CF.CODVENTA = V.CODVENTA), 0) AS IMPORTECOBRO, " &
-                    "ISNULL((SELECT MAX(I.VUELTO) FROM CAJAFACTURASCOBRADAS CF INNER JOIN CAJAINGRESOS I ON I.CODINGRESO = CF.CODINGRESO WHERE CF.CODVENTA = V.CODVENTA), 0) AS VUELTO " &
-                    "FROM VENTAS V INNER JOIN CLIENTES C ON C.CODCLIENTE = V.CODCLIENTE INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE " &
-                    "INNER JOIN MONEDA M ON M.CODMONEDA = V.CODMONEDA INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN VENDEDOR VD ON VD.CODVENDEDOR = V.CODVENDEDOR " &
-                    "LEFT JOIN USUARIO U ON U.CODUSUARIO = V.CODUSUARIO WHERE V.CODVENTA = @VENTA AND ISNULL(V.ESTADO, 0) <> 5", "@VENTA", codigo_de_busqueda).Tables(0)
-    End Function
 
     ''' <summary>
     ''' The sale's header changed (customer, voucher and its number, date, currency and rates, the

@@ -90,9 +90,15 @@ Partial Public Class Ventas
         Return CDec(Val((valor & "").Replace(".", "").Replace(",", ".")))
     End Function
 
-    ''' <summary>The sale with its collection (the order sales' reader).</summary>
+    ''' <summary>The sale with its collection (the order sales' reader), and its user's name (DESUSUARIO), which the sale-change screen shows.</summary>
     Public Function DsRecorrerDescripcion(ByVal codigo_de_busqueda As Long) As DataTable
-        Return New SenVentasOrdenes.VentasOrdenes().DsRecorrerDescripcion(codigo_de_busqueda)
+        Dim venta As DataTable = New SenVentasOrdenes.VentasOrdenes().DsRecorrerDescripcion(codigo_de_busqueda)
+        venta.Columns.Add("DESUSUARIO", GetType(String))
+        For Each fila As DataRow In venta.Rows
+            fila("DESUSUARIO") = Leer("SELECT RTRIM(U.DESUSUARIO) FROM USUARIO U INNER JOIN VENTAS V ON V.CODUSUARIO = U.CODUSUARIO WHERE V.CODVENTA = @VENTA",
+                                      "@VENTA", codigo_de_busqueda).Tables(0).Rows(0)(0)
+        Next
+        Return venta
     End Function
 
     ''' <summary>The containers of the sale.</summary>
