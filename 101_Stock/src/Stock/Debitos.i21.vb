@@ -50,15 +50,7 @@ Partial Public Class Debitos
 
     ''' <summary>The note's lines: what MakeDataSet and MakeDataSet_Debitos write and SentVentas.Ventas.insertar reads.</summary>
     Private Sub MakeTable()
-        detVentas = New DataTable("detVentas")
-        detVentas.Columns.Add("Lin", GetType(Long))
-        detVentas.Columns.Add("CodProducto", GetType(Long))
-        detVentas.Columns.Add("CodMoneda", GetType(Long))
-        detVentas.Columns.Add("Eliminado", GetType(Short))
-        For Each columna As String In {"Codigo", "Descripcion", "Cantidad", "DescuentoLinea", "Exenta", "Gravada", "Iva", "PorIva", "PorDesc", "Descuento",
-                                       "UltimoCosto", "precioventabruto", "precioventaneto", "precioventalista", "Costopromedio", "Porcencomi", "LINEAPEDIDO"}
-            detVentas.Columns.Add(columna, GetType(String))
-        Next
+        detVentas = LineasNota()
     End Sub
 
     ''' <summary>The header, totals, lines and instalments of the note on screen, as AsignarDataBindsBuscar fills them (Pantallas.VaciarNota).</summary>

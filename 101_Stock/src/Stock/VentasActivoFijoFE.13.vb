@@ -220,7 +220,7 @@ Partial Public Class VentasActivoFijoFE
     End Sub
 
     Sub CargarCliente()
-        Dim frmcliente As New ClienteMostrador
+        Dim frmcliente As New ClienteMostrador2
         Dim sentfunc As New Funcion.Funcion
         ' The key is reset before the dialog so an old lookup result is not reused.
         Campo_clave_tablas = 0

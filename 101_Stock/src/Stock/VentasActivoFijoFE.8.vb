@@ -318,7 +318,7 @@ Partial Public Class VentasActivoFijoFE
                     saldocliente()
                     If TextBox13.Text = 1 Then
                         If minimafecha <> "" Then
-                            Dim mifecha As Long = DateDiff(DateInterval.Day, minimafecha, TextBox5.Text)
+                            Dim mifecha As Long = DateDiff(DateInterval.Day, CDate(minimafecha), CDate(TextBox5.Text))
                             If mifecha > VencimientoFactura Then Mensaje("El cliente tiene facturas pendientes de pago mayores a " & VencimientoFactura & " días, necesita autorización para facturar!!!")
                         End If
                     End If
