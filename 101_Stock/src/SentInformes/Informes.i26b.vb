@@ -144,5 +144,83 @@ Partial Public Class Informes
             "NUMEROHASTA", numeroHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
     End Function
 
+#Region " Reposición Nueva "
+
+    ''' <summary>The replenishment order's lines to buy (the products no branch can transfer; TRANSFERIBLE empty), printed as ImpOrdenReposicion lays them out.</summary>
+    Public Function ImpOrdenReposicionPos(ByVal codReposicion As Long, ByVal canDecimales As Integer) As DataSet
+        Return ImpOrdenReposicion(codReposicion, canDecimales, "D.TRANSFERIBLE IS NULL")
+    End Function
+
+    ''' <summary>The replenishment order's lines that branches can transfer (TRANSFERIBLE set): the excess at the chain's level.</summary>
+    Public Function ImpOrdenReposicionNeg(ByVal codReposicion As Long, ByVal canDecimales As Integer) As DataSet
+        Return ImpOrdenReposicion(codReposicion, canDecimales, "D.TRANSFERIBLE IS NOT NULL")
+    End Function
+
+    ''' <summary>
+    ''' A replenishment order (ORDENREPOSICION) printed: Cabecera holds company, branch, voucher, number, date,
+    ''' supplier and observation (Campo1-7) and the total at last cost (Numero1); Detalle a row a line of the
+    ''' filter (barcode, description; ordered quantity, last cost, amount, stock and its days), rounded to canDecimales.
+    ''' </summary>
+    Private Function ImpOrdenReposicion(ByVal codReposicion As Long, ByVal canDecimales As Integer, ByVal filtro As String) As DataSet
+        Dim cabecera As String = "SELECT @EMPRESADES AS Campo1, RTRIM(S.DESSUCURSAL) AS Campo2, RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS Campo3, RTRIM(R.NUMREPOSICION) AS Campo4, " &
+               "CONVERT(VARCHAR(10), R.FECHAREPOSICION, 103) AS Campo5, RTRIM(ISNULL(PV.APELLIDO, '')) + ' ' + RTRIM(ISNULL(PV.NOMBRE, '')) AS Campo6, RTRIM(ISNULL(R.OBSERVACION, '')) AS Campo7, " &
+               "(SELECT ROUND(ISNULL(SUM(D.CANTPEDIDO * ISNULL(D.COSTOULTIMO, 0)), 0), @DECIMALES) FROM ORDENREPOSICIONDETALLE D WHERE D.CODREPOSICION = R.CODREPOSICION AND " & filtro & ") AS Numero1 " &
+               "FROM ORDENREPOSICION R LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = R.CODSUCURSAL LEFT JOIN PROVEEDOR PV ON PV.CODPROVEEDOR = R.CODPROVEEDOR " &
+               "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = R.CODCOMPROBANTE WHERE R.CODREPOSICION = @CODIGO AND R.CODEMPRESA = @EMPRESA"
+        Dim detalle As String = "SELECT RTRIM(P.CODIGOBARRA) AS Campo1, RTRIM(P.DESPRODUCTO) AS Campo2, ISNULL(D.CANTPEDIDO, 0) AS Numero1, ROUND(ISNULL(D.COSTOULTIMO, 0), @DECIMALES) AS Numero2, " &
+               "ROUND(ISNULL(D.CANTPEDIDO, 0) * ISNULL(D.COSTOULTIMO, 0), @DECIMALES) AS Numero3, ISNULL(D.CANTSTOCK, 0) AS Numero4, ISNULL(D.STOCKDIAS, 0) AS Numero5 " &
+               "FROM ORDENREPOSICIONDETALLE D INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE D.CODREPOSICION = @CODIGO AND " & filtro & " ORDER BY D.LINEANUMERO"
+        Return Comprobante("", cabecera, detalle, empCodigo, Empresa(empCodigo), "", codReposicion, canDecimales)
+    End Function
+
+    ''' <summary>The transfers that the automatic replenishment will make: the branches' shares that have stock to spare (TRANSFERIBLE 1).</summary>
+    Public Function infTransferenciasArealizar(ByVal codReposicion As Long) As DataSet
+        Return ReposicionPorSucursal("TransferenciasArealizar", codReposicion, "RDS.TRANSFERIBLE = 1")
+    End Function
+
+    ''' <summary>What the branches will receive: their shares that lack stock (TRANSFERIBLE 0) with a quantity ordered.</summary>
+    Public Function infTransferenciasArecibir(ByVal codReposicion As Long) As DataSet
+        Return ReposicionPorSucursal("TransferenciasArecibir", codReposicion, "RDS.TRANSFERIBLE = 0 AND ISNULL(RDS.CANTPEDIDO, 0) > 0")
+    End Function
+
+    ''' <summary>The branches' detail of a replenishment (all their shares) under the number, date and supplier that the screen shows.</summary>
+    Public Function infPedidoReposicionNuevo(ByVal codigo As Object, ByVal numero As String, ByVal fecha As String, ByVal proveedor As String) As DataSet
+        Dim cabecera As New DataTable
+        For Each columna As String In {"NUMERO", "FECHA", "PROVEEDOR"}
+            cabecera.Columns.Add(columna, GetType(String))
+        Next
+        cabecera.Rows.Add(numero, fecha, proveedor)
+        Return Hoja(cabecera, ReposicionPorSucursal("DETALLE", CLng(Val(codigo & "")), "1 = 1").Tables(0))
+    End Function
+
+    ''' <summary>
+    ''' The branches' shares of a replenishment order (ORDENREPOSICIONDETSUCURSAL) of the filter: branch, product,
+    ''' stock, its days, quantity ordered and what is left of it, whether it can be transferred.
+    ''' </summary>
+    Private Function ReposicionPorSucursal(ByVal tabla As String, ByVal codReposicion As Long, ByVal filtro As String) As DataSet
+        Return LlenarInforme(tabla, "SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS SUCURSAL, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, " &
+            "ISNULL(RDS.CANTSTOCK, 0) AS CANTSTOCK, ISNULL(RDS.STOCKDIAS, 0) AS STOCKDIAS, ISNULL(RDS.CANTPEDIDO, 0) AS CANTPEDIDO, ISNULL(RDS.SALDO, 0) AS SALDO, " &
+            "ISNULL(RDS.TRANSFERIBLE, 0) AS TRANSFERIBLE, ISNULL(RDS.COSTOULTIMO, 0) AS COSTOULTIMO, RTRIM(R.NUMREPOSICION) AS NUMREPOSICION " &
+            "FROM ORDENREPOSICIONDETSUCURSAL RDS INNER JOIN ORDENREPOSICION R ON R.CODREPOSICION = RDS.CODREPOSICION INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = RDS.CODPRODUCTO " &
+            "LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = RDS.CODSUCURSAL WHERE RDS.CODREPOSICION = @CODIGO AND R.CODEMPRESA = @EMPRESA AND " & filtro &
+            " ORDER BY S.NUMSUCURSAL, P.DESPRODUCTO", "@CODIGO", codReposicion)
+    End Function
+
+    ''' <summary>
+    ''' The products to replenish from the sales of the dates (JalvoTec.Reposicion.ReposicionPositivo, with the
+    ''' stock days to keep and the sales' condition) under the dates, days and supplier that the screen shows.
+    ''' </summary>
+    Public Function infReposicionPositivo(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal diasStock As String, ByVal proveedor As String,
+                                          ByVal condicionesVentas As String) As DataSet
+        Dim cabecera As New DataTable
+        For Each columna As String In {"FECHADESDE", "FECHAHASTA", "DIASSTOCK", "PROVEEDOR"}
+            cabecera.Columns.Add(columna, GetType(String))
+        Next
+        cabecera.Rows.Add(fechaDesde, fechaHasta, diasStock, proveedor)
+        Return Hoja(cabecera, New JalvoTec.Reposicion().ReposicionPositivo(fechaDesde, fechaHasta, diasStock, condicionesVentas))
+    End Function
+
+#End Region
+
 End Class
 End Namespace
