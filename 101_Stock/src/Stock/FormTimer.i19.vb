@@ -1,5 +1,3 @@
-Imports CrystalDecisions.Shared
-
 Namespace Stock
 Partial Public Class FormTimer
 
@@ -9,13 +7,8 @@ Partial Public Class FormTimer
     ''' name and date. A mail that cannot go is left for the log; the timer goes on.
     ''' </summary>
     Private Sub ConfiguracionCorreoMovimientoresu(ByVal fecha As String, ByVal titulo As String, ByVal archivo As String, ByVal datos As DataTable, ByVal asunto As String)
-        Dim informe As New DataSet(titulo)
-        informe.Tables.Add(datos.Copy)
         Dim ruta As String = IO.Path.Combine(IO.Path.GetTempPath, archivo)
-        Using reporte As New infLinea
-            reporte.SetDataSource(informe)
-            reporte.ExportToDisk(ExportFormatType.PortableDocFormat, ruta)
-        End Using
+        IO.File.WriteAllBytes(ruta, CrearPDFEnMemoria(datos, titulo, fecha))
         Dim configuracion = FacturacionElectronica.Configuracion.ConfiguracionCorreo
         Dim correo As New Emailer.Correo
         correo.Destinatario = configuracion.CorreoDeEnvio
