@@ -222,5 +222,16 @@ Partial Public Class Informes
 
 #End Region
 
+    ''' <summary>
+    ''' The electronic delivery note of that number and sale, reprinted (Reimpresión de Remisión): the note
+    ''' (REMISION) printed as ImpEntregaMercaderiaElectronico prints it, with its own stamp and the copy given.
+    ''' </summary>
+    Public Function ImpEntregaMercaderiaElectronico(ByVal esquema As String, ByVal codEmpresa As Long, ByVal numRemision As String, ByVal copia As Integer, ByVal codVenta As Long) As DataSet
+        Dim codRemision As Long = CLng(Val(Escalar("SELECT MAX(CODREMISION) FROM REMISION WHERE CODEMPRESA = @EMPRESA AND CODVENTA = @CODIGO AND RTRIM(NUMREMISION) = @NUMERO",
+                                                   codVenta, "@EMPRESA", CStr(codEmpresa), "@NUMERO", Trim(numRemision))))
+        Dim timbrado As String = Escalar("SELECT RTRIM(NROTIMBRADO) FROM REMISION WHERE CODREMISION = @CODIGO", codRemision)
+        Return ImpEntregaMercaderiaElectronico(esquema, codEmpresa, Empresa(codEmpresa), numRemision, "", Nothing, "", timbrado, "", "", "", CStr(copia), codRemision, "", "", 0, 1)
+    End Function
+
 End Class
 End Namespace

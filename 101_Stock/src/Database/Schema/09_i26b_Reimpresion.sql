@@ -6,3 +6,9 @@ CREATE TABLE CAJAINGRESOS (
     CODCOBRADOR NUMERIC(18,0)
 )
 GO
+-- The voucher type of a delivery, by which Reimpresión de Remisión finds the delivery of a number.
+CREATE TABLE VENTASENTREGA (
+    CODVENTA NUMERIC(18,0) NOT NULL,
+    CODCOMPROBANTE NUMERIC(18,0)
+)
+GO
