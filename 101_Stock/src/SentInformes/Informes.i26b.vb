@@ -233,5 +233,57 @@ Partial Public Class Informes
         Return ImpEntregaMercaderiaElectronico(esquema, codEmpresa, Empresa(codEmpresa), numRemision, "", Nothing, "", timbrado, "", "", "", CStr(copia), codRemision, "", "", 0, 1)
     End Function
 
+#Region " Recibo de Mercaderías por Remisión "
+
+    ''' <summary>
+    ''' The lines of the purchases' delivery notes (REMISIONCOMPRAS) of the screen's condition on the notes (its
+    ''' columns unqualified), with their branch, supplier, purchase and product; the ranges typed head the listing.
+    ''' </summary>
+    Public Function infControlCargaRemisionCompra(ByVal moneda As Object, ByVal desMoneda As String, ByVal cotizacion As String, ByVal decimales As Integer,
+                                                  ByVal sucursalDesde As String, ByVal desSucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalHasta As String,
+                                                  ByVal proveedorDesde As String, ByVal desProveedorDesde As String, ByVal proveedorHasta As String, ByVal desProveedorHasta As String,
+                                                  ByVal comprobanteDesde As String, ByVal desComprobanteDesde As String, ByVal comprobanteHasta As String, ByVal desComprobanteHasta As String,
+                                                  ByVal numeroDesde As String, ByVal numeroHasta As String, ByVal productoDesde As String, ByVal desProductoDesde As String,
+                                                  ByVal productoHasta As String, ByVal desProductoHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                  ByVal condiciones As String, ByVal tipoReporte As Integer) As DataSet
+        Return LlenarInforme("ControlCargaRemisionCompra", "SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(R.NUMREMISION) AS NUMREMISION, " &
+            "CONVERT(VARCHAR(10), R.FECHARECEPCION, 103) AS FECHARECEPCION, RTRIM(ISNULL(PV.NUMPROVEEDOR, '')) AS NUMPROVEEDOR, " &
+            "RTRIM(ISNULL(PV.APELLIDO, '')) + ' ' + RTRIM(ISNULL(PV.NOMBRE, '')) AS PROVEEDOR, RTRIM(ISNULL(C.NUMCOMPRA, '')) AS NUMCOMPRA, " &
+            "RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, ROUND(ISNULL(D.CANTIDAD, 0), @DECIMALES) AS CANTIDAD " &
+            "FROM REMISIONCOMPRAS R INNER JOIN REMISIONCOMPRASDETALLE D ON D.CODREMISIONCOMPRA = R.CODREMISIONCOMPRA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = R.CODSUCURSAL LEFT JOIN PROVEEDOR PV ON PV.CODPROVEEDOR = R.CODPROVEEDOR LEFT JOIN COMPRAS C ON C.CODCOMPRA = R.CODCOMPRA " &
+            "WHERE R.CODEMPRESA = @EMPRESA AND R.CODREMISIONCOMPRA IN (SELECT CODREMISIONCOMPRA FROM REMISIONCOMPRAS WHERE CODEMPRESA = @EMPRESA " & condiciones & ") " &
+            "ORDER BY S.NUMSUCURSAL, R.NUMREMISION, D.LINEANUMERO",
+            "@DECIMALES", decimales, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDEPROVEEDOR", desProveedorDesde,
+            "HASTAPROVEEDOR", desProveedorHasta, "DESDECOMPROBANTE", desComprobanteDesde, "HASTACOMPROBANTE", desComprobanteHasta, "NUMERODESDE", numeroDesde,
+            "NUMEROHASTA", numeroHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' A purchase's delivery note printed in the delivery notes' layout: the note of that code, else the company's
+    ''' last of that number and reception date; the supplier stands where a sale's customer does and the purchase's
+    ''' number where the sale's, with the note's voucher type (numComprobante) and the purchase's (codComprobante).
+    ''' </summary>
+    Public Function ImprimirRemisionCompras(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal numRemision As String,
+                                            ByVal numComprobante As String, ByVal codComprobante As Long, ByVal fecha As String, ByVal codRemision As Long) As DataSet
+        If codRemision = 0 Then
+            codRemision = CLng(Val(Escalar("SELECT MAX(CODREMISIONCOMPRA) FROM REMISIONCOMPRAS WHERE CODEMPRESA = @CODIGO AND RTRIM(NUMREMISION) = @NUMERO " &
+                                           "AND CONVERT(VARCHAR(10), FECHARECEPCION, 103) = @FECHA", codEmpresa, "@NUMERO", Trim(numRemision), "@FECHA", Trim(fecha))))
+        End If
+        Dim cabecera As String = "SELECT @EMPRESADES AS Campo1, RTRIM(ISNULL(S.DESSUCURSAL, '')) AS Campo2, RTRIM(R.NUMREMISION) AS Campo3, " &
+              "CONVERT(VARCHAR(10), R.FECHARECEPCION, 103) AS Campo4, CONVERT(VARCHAR(10), R.FECHATERMINO, 103) AS Campo5, " &
+              "RTRIM(ISNULL(PV.APELLIDO, '')) + ' ' + RTRIM(ISNULL(PV.NOMBRE, '')) AS Campo6, RTRIM(ISNULL(PV.RUC, '')) AS Campo7, RTRIM(ISNULL(R.OBSERVACION, '')) AS Campo8, " &
+              "RTRIM(ISNULL(C.NUMCOMPRA, '')) AS Campo9, RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS Campo10, RTRIM(ISNULL(TR.DESCOMPROBANTE, '')) AS Campo11, " &
+              "RTRIM(ISNULL(R.NROTIMBRADO, '')) AS Campo14 FROM REMISIONCOMPRAS R LEFT JOIN COMPRAS C ON C.CODCOMPRA = R.CODCOMPRA " &
+              "LEFT JOIN PROVEEDOR PV ON PV.CODPROVEEDOR = R.CODPROVEEDOR LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = R.CODSUCURSAL " &
+              "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = @COMPRA LEFT JOIN TIPOCOMPROBANTE TR ON TR.CODCOMPROBANTE = R.CODCOMPROBANTE " &
+              "WHERE R.CODREMISIONCOMPRA = @CODIGO AND R.CODEMPRESA = @EMPRESA"
+        Dim detalle As String = "SELECT RTRIM(P.CODIGOBARRA) AS Campo1, RTRIM(P.DESPRODUCTO) AS Campo2, D.CANTIDAD AS Numero1 FROM REMISIONCOMPRASDETALLE D " &
+              "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE D.CODREMISIONCOMPRA = @CODIGO ORDER BY D.LINEANUMERO"
+        Return Comprobante(esquema, cabecera, detalle, codEmpresa, desEmpresa, "", codRemision, 0, "@COMPRA", CStr(codComprobante))
+    End Function
+
+#End Region
+
 End Class
 End Namespace

@@ -3,6 +3,16 @@ Imports CrystalDecisions.Shared
 Namespace Stock
 Partial Module Principal
 
+    ''' <summary>1 while a sale's delivery note is being made from the sale's screen, else 0: a goods' receipt then keeps the date it has.</summary>
+    Public generaremision As Integer
+
+    ''' <summary>This machine's stamp number (NroTimbrado of ElriVo.xml), as the goods' receipt by delivery note hands it with the note.</summary>
+    Public ReadOnly Property NroTimbradoRemision As String
+        Get
+            Return NroTimbrado
+        End Get
+    End Property
+
     ''' <summary>
     ''' A day's report of movements (its rows of the log) as a PDF in memory, in the list layout (infLinea),
     ''' titled with the report's name and date: what Reporte por Correo saves and the timer's daily mails attach.
