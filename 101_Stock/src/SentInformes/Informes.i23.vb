@@ -243,6 +243,11 @@ Partial Public Class Informes
         Return ImpOrdenProduccion("ORDENPRODCOCINADO", "ORDENPRODCOCINADODET", "ORDENPRODCOCINADOMP", "CODORDENPROD", "CODPRODUCTOMP", codOrden, decimales)
     End Function
 
+    ''' <summary>The derived products' production order (codOrden) as its printout reads it, as the pasta order's (ImpOrdenProduccionPasta).</summary>
+    Public Function ImpOrdenProduccionDerivado(ByVal codOrden As Long, ByVal decimales As Integer) As DataSet
+        Return ImpOrdenProduccion("ORDENPRODUCCIONDERIVADO", "ORDENPRODUCCIONDERIVADODETALLE", "ORDENPRODUCCIONDERIVADOMATERIAPRIMA", "CODORDENPRODUCCION", "CODPRODUCTOMATERIAPRIMA", codOrden, decimales)
+    End Function
+
     ''' <summary>The production order (codOrden, ORDENPRODUCCION) as its printout reads it, as the pasta order's (ImpOrdenProduccionPasta).</summary>
     Public Function ImpOrdenProduccion(ByVal codOrden As Long, ByVal decimales As Integer) As DataSet
         Return ImpOrdenProduccion("ORDENPRODUCCION", "ORDENPRODUCCIONDETALLE", "ORDENPRODUCCIONMATERIAPRIMA", "CODORDENPRODUCCION", "CODPRODUCTOMATERIAPRIMA", codOrden, decimales)

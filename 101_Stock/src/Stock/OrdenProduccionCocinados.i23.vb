@@ -105,15 +105,7 @@ Partial Public Class OrdenProduccionCocinados
 
     ''' <summary>The company's default currency and its rate for the order's date.</summary>
     Private Sub MonedaPredeterminada()
-        Dim moneda As DataTable = funcion.Predeterminado("CODMONEDA", "NUMMONEDA", "DESMONEDA", "MONEDA", EmpCodigo, "PRIORIDAD").Tables("Table")
-        If moneda.Rows.Count = 0 Then
-            Mensaje("No existe moneda predeterminada", WinPopup1)
-            Exit Sub
-        End If
-        TextBox8.Tag = moneda.Rows(0).Item("CODMONEDA")
-        TextBox8.Text = moneda.Rows(0).Item("NUMMONEDA")
-        Label11.Text = moneda.Rows(0).Item("DESMONEDA")
-        MonedaCotizacion()
+        If MonedaOrdenPredeterminada(TextBox8, Label11, WinPopup1) Then MonedaCotizacion()
     End Sub
 
     ''' <summary>The currency's selling rates for the order's date; a message when it has none.</summary>

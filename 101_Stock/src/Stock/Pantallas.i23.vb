@@ -163,6 +163,19 @@ Partial Module Pantallas
         Return decimales
     End Function
 
+    ''' <summary>A production order's currency: the company's default (the first by priority) in its box and label; False and a message when it has none.</summary>
+    Public Function MonedaOrdenPredeterminada(ByVal moneda As TextBox, ByVal descripcion As Label, ByVal win As WinPopup.WinPopup) As Boolean
+        Dim predeterminada As DataTable = funcion.Predeterminado("CODMONEDA", "NUMMONEDA", "DESMONEDA", "MONEDA", EmpCodigo, "PRIORIDAD").Tables("Table")
+        If predeterminada.Rows.Count = 0 Then
+            Mensaje("No existe moneda predeterminada", win)
+            Return False
+        End If
+        moneda.Tag = predeterminada.Rows(0).Item("CODMONEDA")
+        moneda.Text = predeterminada.Rows(0).Item("NUMMONEDA")
+        descripcion.Text = predeterminada.Rows(0).Item("DESMONEDA")
+        Return True
+    End Function
+
     ''' <summary>A production order's currency's selling rates for the date in the rate boxes; a message when it has none.</summary>
     Public Sub CotizacionOrden(ByVal moneda As TextBox, ByVal fecha As Fecha.Fecha, ByVal cotizacion1 As TxtMoneda.TxtMoneda, ByVal cotizacion2 As TxtMoneda.TxtMoneda,
                                ByVal win As WinPopup.WinPopup)
