@@ -26,10 +26,10 @@ Partial Public Class MovimientoHabitacion
                 dias = TxtMoneda3.Text
                 importe = Me.TxtMoneda5.Text
 
-                Me.TxtMoneda4.TextoSQL(Math.Round(importe, CANDECIMALESCANTIDAD))
+                Me.TxtMoneda4.TextoSQL(Math.Round(importe, CInt(CANDECIMALESCANTIDAD)))
                 ' The old amount becomes the unit price and the amount becomes days times that
                 ' price: with 3 days and 100 in the amount field, price shows 100 and amount 300.
-                Me.TxtMoneda5.TextoSQL(Math.Round(dias * importe, CANDECIMALESCANTIDAD))
+                Me.TxtMoneda5.TextoSQL(Math.Round(dias * importe, CInt(CANDECIMALESCANTIDAD)))
             Else
                 Mensaje("Cantidad de dias no valida. Ingrese al menos 1 día")
                 Me.TxtMoneda3.TextoSQL(1)

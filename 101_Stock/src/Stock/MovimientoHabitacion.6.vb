@@ -269,11 +269,11 @@ Partial Public Class MovimientoHabitacion
                 precio = Convert.ToDouble(CDec(TxtMoneda4.Text))
                 ' The total is dias times the entered price, rounded to CANDECIMALESCANTIDAD
                 ' places. For example, dias 3 and price 1100 give 3300.
-                TxtMoneda5.TextoSQL(Math.Round(Convert.ToDouble(dias) * precio, CANDECIMALESCANTIDAD))
+                TxtMoneda5.TextoSQL(Math.Round(Convert.ToDouble(dias) * precio, CInt(CANDECIMALESCANTIDAD)))
             Else
                 Principal.Mensaje("Precio no valido..!!")
-                TxtMoneda4.TextoSQL(Math.Round(preciolista, CANDECIMALESCANTIDAD))
-                TxtMoneda5.TextoSQL(Math.Round(preciolista * dias, CANDECIMALESCANTIDAD))
+                TxtMoneda4.TextoSQL(Math.Round(preciolista, CInt(CANDECIMALESCANTIDAD)))
+                TxtMoneda5.TextoSQL(Math.Round(preciolista * dias, CInt(CANDECIMALESCANTIDAD)))
                 TxtMoneda4.Focus()
             End If
         Else
