@@ -68,4 +68,111 @@ Partial Public Class Ventas
         Return CDec(existencia.Rows(0)(0))
     End Function
 
+
+    ''' <summary>
+    ''' The motel's sale of a stay (FrmFacturacionHabitacion): InsertarVentaHotel with the stay and
+    ''' its room; the new sale's code, 0 when nothing was saved.
+    ''' </summary>
+    Public Function InsertarVentaMotel(ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Long, ByVal codCliente As Long,
+                                       ByVal codComprobante As Long, ByVal fechaVenta As Date, ByVal cotizacion1 As Decimal, ByVal cotizacion2 As Decimal, ByVal codVendedor As Long,
+                                       ByVal codigo_ip As String, ByVal tipoPrecio As Integer, ByVal codCondicion As Long, ByVal codLista As Long, ByVal establecimiento As String,
+                                       ByVal puntoExpedicion As String, ByVal nroTimbrado As String, ByVal numCaja As Long, ByVal codApertura As Long, ByVal codEstadia As Long,
+                                       ByVal codHabitacion As Long, ByVal detalles As DataTable, ByVal cobros As DataTable, ByVal esTicket As Boolean, ByVal codCobrador As Long,
+                                       ByVal inicioValidezTimbrado As String) As Long
+        Return InsertarVentaHotel(codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, fechaVenta, cotizacion1, cotizacion2, codVendedor, codigo_ip,
+                                  tipoPrecio, codCondicion, codLista, establecimiento, puntoExpedicion, nroTimbrado, numCaja, codApertura, codEstadia, codHabitacion, detalles,
+                                  cobros, esTicket, codCobrador, inicioValidezTimbrado)
+    End Function
+
+    ''' <summary>A sale after a stay (FrmVentaPostEstadia), of the room given and no stay, as InsertarVentaMotel saves one.</summary>
+    Public Function InsertarVentaPostEstadia(ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Long, ByVal codCliente As Long,
+                                             ByVal codComprobante As Long, ByVal fechaVenta As Date, ByVal cotizacion1 As Decimal, ByVal cotizacion2 As Decimal, ByVal codVendedor As Long,
+                                             ByVal codigo_ip As String, ByVal tipoPrecio As Integer, ByVal codCondicion As Long, ByVal codLista As Long, ByVal establecimiento As String,
+                                             ByVal puntoExpedicion As String, ByVal nroTimbrado As String, ByVal numCaja As Long, ByVal codApertura As Long, ByVal detalles As DataTable,
+                                             ByVal cobros As DataTable, ByVal esTicket As Boolean, ByVal codCobrador As Long, ByVal inicioValidezTimbrado As String,
+                                             ByVal codHabitacion As Long) As Long
+        Return InsertarVentaHotel(codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, fechaVenta, cotizacion1, cotizacion2, codVendedor, codigo_ip,
+                                  tipoPrecio, codCondicion, codLista, establecimiento, puntoExpedicion, nroTimbrado, numCaja, codApertura, 0, codHabitacion, detalles,
+                                  cobros, esTicket, codCobrador, inicioValidezTimbrado)
+    End Function
+
+    ''' <summary>
+    ''' A cash sale of the motel in one transaction: its number (the voucher's next one of this
+    ''' machine, DETPC, after the establishment and point of issue on an invoice), its header with
+    ''' its totals (exempt, taxed, VAT of each line's rate), its lines (CodProducto, Cantidad, the
+    ''' prices, costs and rates, Descripcion), each taken out of the stock of its branch
+    ''' (CodSucursalStock) when the product keeps stock, and its collection in the register's
+    ''' opening (Linea, CodFormaCobro, Importe, CodMoneda and rates of each payment); 0 when it fails.
+    ''' </summary>
+    Private Function InsertarVentaHotel(ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Long, ByVal codCliente As Long,
+                                        ByVal codComprobante As Long, ByVal fechaVenta As Date, ByVal cotizacion1 As Decimal, ByVal cotizacion2 As Decimal, ByVal codVendedor As Long,
+                                        ByVal codigo_ip As String, ByVal tipoPrecio As Integer, ByVal codCondicion As Long, ByVal codLista As Long, ByVal establecimiento As String,
+                                        ByVal puntoExpedicion As String, ByVal nroTimbrado As String, ByVal numCaja As Long, ByVal codApertura As Long, ByVal codEstadia As Long,
+                                        ByVal codHabitacion As Long, ByVal detalles As DataTable, ByVal cobros As DataTable, ByVal esTicket As Boolean, ByVal codCobrador As Long,
+                                        ByVal inicioValidezTimbrado As String) As Long
+        Dim codVenta As Long = 0
+        Dim exenta, gravada, iva As Decimal
+        For Each linea As DataRow In detalles.Rows
+            Dim importe As Decimal = CDec(linea("Cantidad")) * CDec(linea("PrecioVentaBruto"))
+            Dim tasa As Decimal = CDec(linea("PorIva"))
+            If tasa = 0 Then exenta += importe Else gravada += importe : iva += Math.Round(importe - importe / (1 + tasa / 100), 2)
+        Next
+        Dim guardado As Boolean = New Funcion.Funcion().EnTransaccion(
+            Function(c)
+                Dim comprobante As Object() = {"@IP", If(codigo_ip, ""), "@EMPRESA", codEmpresa, "@SUCURSAL", codSucursal, "@COMPROBANTE", codComprobante}
+                Dim numero As Long = CLng(Valor(c, "SELECT ISNULL(MAX(ULTIMO), 0) + 1 FROM DETPC WHERE IP = @IP AND CODEMPRESA = @EMPRESA AND CODSUCURSAL = @SUCURSAL AND CODCOMPROBANTE = @COMPROBANTE", comprobante))
+                Valor(c, "UPDATE DETPC SET ULTIMO = @NUMERO WHERE IP = @IP AND CODEMPRESA = @EMPRESA AND CODSUCURSAL = @SUCURSAL AND CODCOMPROBANTE = @COMPROBANTE",
+                      comprobante.Concat({"@NUMERO", numero}).ToArray())
+                codVenta = CLng(Valor(c, "SELECT ISNULL(MAX(CODVENTA), 0) + 1 FROM VENTAS"))
+                Valor(c, "INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODSUCURSAL, CODCLIENTE, CODCOMPROBANTE, CODMONEDA, NUMVENTA, NROTIMBRADO, INICIOVALIDEZTIMBRADO, FECHAVENTA, " &
+                      "COTIZACION1, COTIZACION2, CODVENDEDOR, CODUSUARIO, CODCONDICION, CODLISTA, TIPOPRECIO, NUMCAJA, TOTALEXENTA, TOTALGRAVADA, TOTALIVA, TOTALVENTA, " &
+                      "ESTADO, CODCOBRADOR, CODESTADIA, CODHABITACION, FECGRA) VALUES (@VENTA, @EMPRESA, @SUCURSAL, @CLIENTE, @COMPROBANTE, @MONEDA, @NUMVENTA, @TIMBRADO, " &
+                      "NULLIF(@VALIDEZ, ''), @FECHA, @COTIZACION1, @COTIZACION2, @VENDEDOR, @USUARIO, @CONDICION, @LISTA, @TIPOPRECIO, @CAJA, @EXENTA, @GRAVADA, @IVA, " &
+                      "@TOTAL, 0, @COBRADOR, NULLIF(@ESTADIA, 0), NULLIF(@HABITACION, 0), GETDATE())",
+                      "@VENTA", codVenta, "@EMPRESA", codEmpresa, "@SUCURSAL", codSucursal, "@CLIENTE", codCliente, "@COMPROBANTE", codComprobante, "@MONEDA", codMoneda,
+                      "@NUMVENTA", If(esTicket, CStr(numero), establecimiento & puntoExpedicion & CStr(numero).PadLeft(7, "0"c)), "@TIMBRADO", If(nroTimbrado, ""),
+                      "@VALIDEZ", If(inicioValidezTimbrado, ""), "@FECHA", fechaVenta, "@COTIZACION1", cotizacion1, "@COTIZACION2", cotizacion2, "@VENDEDOR", codVendedor,
+                      "@USUARIO", codUsuario, "@CONDICION", codCondicion, "@LISTA", codLista, "@TIPOPRECIO", tipoPrecio, "@CAJA", numCaja,
+                      "@EXENTA", exenta, "@GRAVADA", gravada, "@IVA", iva, "@TOTAL", exenta + gravada, "@COBRADOR", codCobrador, "@ESTADIA", codEstadia, "@HABITACION", codHabitacion)
+                For n As Integer = 0 To detalles.Rows.Count - 1
+                    Dim l As DataRow = detalles.Rows(n)
+                    Valor(c, "INSERT INTO VENTASDETALLE (CODVENTA, LINEANUMERO, CODPRODUCTO, CODMONEDA, DESCRIPCION, CANTIDADVENTA, PRECIOVENTABRUTO, PRECIOVENTANETO, " &
+                          "PRECIOVENTALISTA, COSTOPROMEDIO, COSTOULTIMO, IVA, [DESC], PORCENCOMI, CODSUCURSAL) VALUES (@VENTA, @LINEA, @PRODUCTO, @MONEDA, @DESCRIPCION, @CANTIDAD, " &
+                          "@BRUTO, @NETO, @LISTA, @COSTOPP, @COSTO, @IVA, @DESC, @COMISION, @STOCK) " &
+                          "UPDATE PS SET PS.CANTIDAD = PS.CANTIDAD - @CANTIDAD FROM PRODUCTOSUCURSAL PS INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = PS.CODPRODUCTO " &
+                          "WHERE PS.CODPRODUCTO = @PRODUCTO AND PS.CODSUCURSAL = @STOCK AND ISNULL(P.ACTUALIZARSTOCK, 1) = 1",
+                          "@VENTA", codVenta, "@LINEA", n + 1, "@PRODUCTO", l("CodProducto"), "@MONEDA", l("CodMoneda"), "@DESCRIPCION", l("Descripcion") & "",
+                          "@CANTIDAD", l("Cantidad"), "@BRUTO", l("PrecioVentaBruto"), "@NETO", l("PrecioVentaNeto"), "@LISTA", l("PrecioVentaLista"),
+                          "@COSTOPP", l("CostoPromedio"), "@COSTO", l("UltimoCosto"), "@IVA", l("PorIva"), "@DESC", l("PorDesc"), "@COMISION", l("PorcenComi"),
+                          "@STOCK", If(Val(l("CodSucursalStock") & "") = 0, codSucursal, l("CodSucursalStock")))
+                Next
+                If cobros.Rows.Count > 0 Then
+                    Dim codIngreso As Long = CLng(Valor(c, "SELECT ISNULL(MAX(CODINGRESO), 0) + 1 FROM CAJAINGRESOS"))
+                    Valor(c, "INSERT INTO CAJAINGRESOS (CODINGRESO, TIPOINGRESO, CODUSUARIO, CODEMPRESA, NUMCAJA, CODAPERTURA, CODMONEDA, COTIZACION1, COTIZACION2, VUELTO, " &
+                          "FECINGRESO, FECGRA, OBSERVACION, CODCOBRADOR) VALUES (@INGRESO, 0, @USUARIO, @EMPRESA, @CAJA, @APERTURA, @MONEDA, @COTIZACION1, @COTIZACION2, 0, @FECHA, " &
+                          "GETDATE(), '', @COBRADOR) INSERT INTO CAJAFACTURASCOBRADAS (CODINGRESO, CODVENTA) VALUES (@INGRESO, @VENTA)",
+                          "@INGRESO", codIngreso, "@USUARIO", codUsuario, "@EMPRESA", codEmpresa, "@CAJA", numCaja, "@APERTURA", codApertura, "@MONEDA", codMoneda,
+                          "@COTIZACION1", cotizacion1, "@COTIZACION2", cotizacion2, "@FECHA", fechaVenta, "@COBRADOR", codCobrador, "@VENTA", codVenta)
+                    For Each cobro As DataRow In cobros.Rows
+                        Valor(c, "INSERT INTO CAJAFORMACOBRO (CODFORMACOBRO, CODINGRESO, CODFORCOBRO, CODMONEDA, COTIZACION1, COTIZACION2, IMPORTE) " &
+                              "VALUES (@LINEA, @INGRESO, @FORMA, @MONEDA, @COTIZACION1, @COTIZACION2, @IMPORTE)",
+                              "@LINEA", cobro("Linea"), "@INGRESO", codIngreso, "@FORMA", cobro("CodFormaCobro"), "@MONEDA", cobro("CodMoneda"),
+                              "@COTIZACION1", cobro("Cotizacion1"), "@COTIZACION2", cobro("Cotizacion2"), "@IMPORTE", cobro("Importe"))
+                    Next
+                End If
+                Return True
+            End Function)
+        Return If(guardado, codVenta, 0)
+    End Function
+
+    ''' <summary>Runs the statement on the transaction's command with the pairs of name and value; its first value.</summary>
+    Private Shared Function Valor(ByVal comando As SqlCommand, ByVal texto As String, ByVal ParamArray valores() As Object) As Object
+        comando.CommandText = texto
+        comando.Parameters.Clear()
+        For i As Integer = 0 To valores.Length - 2 Step 2
+            comando.Parameters.AddWithValue(CStr(valores(i)), If(valores(i + 1), DBNull.Value))
+        Next
+        Return comando.ExecuteScalar()
+    End Function
+
 End Class

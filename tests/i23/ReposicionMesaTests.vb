@@ -4,7 +4,8 @@ Imports Xunit
 ''' <summary>
 ''' The data parts that the screens M and O are the first to call: the automatic transfers of a
 ''' replenishment (Orden de Compra por Reposición), a restaurant table's account (the Mesa screens) and
-''' a product's stock in all the company's branches (the preparation orders).
+''' a product's stock in all the company's branches (the preparation orders) and the motel's sale
+''' after a stay (FrmVentaPostEstadia, FrmFacturacionHabitacion).
 ''' </summary>
 <CollectionDefinition("i23")>
 Public Class I23Collection
@@ -76,6 +77,34 @@ Public Class ReposicionMesaTests
                  "DELETE FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 23001 " &
                  "INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, CANTIDAD) VALUES (23001, 231, 4.5), (23001, 232, -1), (23001, 233, 100)")
         Assert.Equal(3.5D, New SentVentas.Ventas().ExistenciaTotalProducto(23001, 1))
+    End Sub
+
+    <Fact>
+    Public Sub VentaMotel_NumeraDescuentaStockDeSuSucursalYCobra()
+        Ejecutar("DELETE FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 23001 DELETE FROM DETPC WHERE IP = 'I23' AND CODCOMPROBANTE = 246 " &
+                 "UPDATE PRODUCTOS SET ACTUALIZARSTOCK = 1 WHERE CODPRODUCTO = 23001 " &
+                 "INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, CANTIDAD) VALUES (23001, 232, 10) " &
+                 "INSERT INTO DETPC (IP, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, ULTIMO) VALUES ('I23', 1, 1, 246, 41)")
+        Dim lineas As New DataTable
+        For Each columna As String In {"CodProducto", "CodMoneda", "Cantidad", "PrecioVentaBruto", "PrecioVentaNeto", "PrecioVentaLista", "CostoPromedio", "UltimoCosto", "PorIva",
+                                       "PorDesc", "PorcenComi", "CodSucursalStock"}
+            lineas.Columns.Add(columna, GetType(Decimal))
+        Next
+        lineas.Columns.Add("Descripcion")
+        lineas.Rows.Add(23001, 1, 2, 55, 50, 55, 9, 10, 10, 0, 0, 232, "PRODUCTO I23")
+        Dim cobros As New DataTable
+        For Each columna As String In {"Linea", "CodFormaCobro", "Importe", "CodMoneda", "Cotizacion1", "Cotizacion2"}
+            cobros.Columns.Add(columna, GetType(Decimal))
+        Next
+        cobros.Rows.Add(1, 1, 110, 1, 1, 1)
+        Dim codigo As Long = New SentVentas.Ventas().InsertarVentaPostEstadia(1, 1, 1, 1, 23001, 246, Today, 1, 1, 23, "I23", 1, 1, 1, "001", "002", "12345", 1, 5, lineas, cobros,
+                                                                               False, 0, "", 7)
+        Assert.True(codigo > 0)
+        Assert.Equal("0010020000042|110.00|10.00|7|42", CStr(Ejecutar("SELECT RTRIM(V.NUMVENTA) + '|' + CAST(V.TOTALVENTA AS VARCHAR(20)) + '|' + CAST(V.TOTALIVA AS VARCHAR(20)) + '|' + " &
+                                                                     "CAST(V.CODHABITACION AS VARCHAR(9)) + '|' + CAST(D.ULTIMO AS VARCHAR(9)) FROM VENTAS V, DETPC D " &
+                                                                     "WHERE V.CODVENTA = " & codigo & " AND D.IP = 'I23' AND D.CODCOMPROBANTE = 246")))
+        Assert.Equal(8D, CDec(Ejecutar("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 23001 AND CODSUCURSAL = 232")))
+        Assert.Equal(110D, CDec(Ejecutar("SELECT F.IMPORTE FROM CAJAFORMACOBRO F INNER JOIN CAJAFACTURASCOBRADAS C ON C.CODINGRESO = F.CODINGRESO WHERE C.CODVENTA = " & codigo)))
     End Sub
 
 End Class

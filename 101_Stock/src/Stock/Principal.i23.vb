@@ -7,5 +7,27 @@ Partial Module Principal
     ''' </summary>
     Public nombreImpresoraRemota As String = ""
 
+    ''' <summary>The session's branch's establishment number (SUCURSAL.NUMESTABLECIMIENTO), which the motel's invoices carry before their point of issue; empty when it has none.</summary>
+    Public ReadOnly Property CodigoEstablecimiento As String
+        Get
+            Dim numero As String = funcion.Descripcion_Tabla("NUMESTABLECIMIENTO", "SUCURSAL", "CODSUCURSAL", CStr(SucCodigo), CStr(EmpCodigo))
+            Return If(numero = "0", "", numero)
+        End Get
+    End Property
+
+    ''' <summary>The stamp (timbrado) that this machine's tickets print: ElriVo.xml's NroTimbrado, as the other tickets print it.</summary>
+    Public ReadOnly Property NroTimbrado_TICKET As String
+        Get
+            Return If(NroTimbrado, "")
+        End Get
+    End Property
+
+    ''' <summary>The start of that stamp's validity (DETPC.INICIOVALIDEZTIMBRADO of this machine), dd/mm/yyyy; empty when none.</summary>
+    Public ReadOnly Property ValidezTimbrado As String
+        Get
+            Return funcion.Obtener_Fecha("INICIOVALIDEZTIMBRADO", "DETPC", "CODSUCURSAL = " & CStr(SucCodigo) & " AND NROTIMBRADO = '" & Replace(NroTimbrado_TICKET, "'", "''") & "' AND IP", IpMaquina, CStr(EmpCodigo))
+        End Get
+    End Property
+
 End Module
 End Namespace
