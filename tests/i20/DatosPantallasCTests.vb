@@ -97,4 +97,56 @@ Public Class DatosPantallasCTests
         Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM COBRANZADEPOSITO WHERE CODCOBRANZA = 2101")))
     End Sub
 
+    ''' <summary>
+    ''' The purchase of the CompraCOPIA screens saved with a range of TPY cards and an equipment: its
+    ''' units come into the branch's stock under the purchase, its line keeps its deposit and batch and
+    ''' its quantity goes to that deposit, and the purchase deleted takes its units with it.
+    ''' </summary>
+    <Fact>
+    Public Sub LaCompraConTarjetasGuardaSusUnidadesEnSuDeposito()
+        Using New Cultura("es-PY")
+            Valor("INSERT INTO PROVEEDOR (CODPROVEEDOR, NUMPROVEEDOR, APELLIDO, CODEMPRESA) VALUES (2201, 'P2201', 'PROV', 1) " &
+                  "INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO, CODIVA, CODMONEDA) VALUES (2201, 1, 'TPY2201', 'TARJETA', 2201, 1) " &
+                  "INSERT INTO IVA (CODIVA, CODEMPRESA, PORCENTAJEIVA, COHEFICIENTE) VALUES (2201, 1, 0, 1) " &
+                  "INSERT INTO SUCURSAL (CODSUCURSAL, CODEMPRESA, NUMSUCURSAL, DESSUCURSAL, CODSUCURSALPERTENECE) VALUES (2202, 1, '2202', 'DEPOSITO', 1)")
+            Dim lineas As New DataTable("detCompra")
+            For Each columna As String In {"CodProducto", "Cantidad", "Costo", "CostoBruto", "PorIva", "UltimoCosto", "FactorPromedio", "CostoPPMaestro", "Costopp",
+                                           "sugemayo", "sugedeta", "CodSucursal", "Lote", "vencimiento", "PorcenDes"}
+                lineas.Columns.Add(columna)
+            Next
+            lineas.Rows.Add(2201, "3", "100", "100", "0", "100", "100", "100", "100", "0", "0", "2202", "L-1", "31/12/2030", "0")
+            Dim tarjetas As New DataTable("Tarjeta")
+            For Each columna As String In {"CodProducto", "NumTpy", "Cantidad", "DesdeCodigo", "HastaCodigo"}
+                tarjetas.Columns.Add(columna)
+            Next
+            tarjetas.Rows.Add(2201, "0007", "3", "0007", "0009")
+            Dim equipos As New DataTable("detEsn")
+            equipos.Columns.Add("CodProducto") : equipos.Columns.Add("ESN")
+            equipos.Rows.Add(2201, "ESN-2201")
+            Dim vacia As Func(Of String, DataTable) = Function(nombre) New DataTable(nombre)
+            Dim compras As New SentCompras.Compras
+            Dim codigo As Long
+            Sesion.Cerrar(Sub() codigo = compras.InsertarCopia(1, 1, 1, 1, 2201, 1, "001-001-2201", "0", Today.ToShortDateString, "1", "1", "300", "0", "0", "300", "0", "0", "1",
+                                                       lineas, vacia("detPaganza"), "127.0.0.1", 0, 0, 0, vacia("OC"), vacia("GC"), vacia("PP"), 0, tarjetas, equipos,
+                                                       vacia("SimCard"), vacia("FP"), vacia("TC"), vacia("dtDetalle"), vacia("NC"), vacia("CH"), vacia("RET"), "", "ADMIN",
+                                                       "0", "0", "0", "", Today.ToShortDateString, 1, "127.0.0.1", "FC", "", "0", "1", "0", "0", "0", ""))
+            Assert.True(codigo > 0, String.Join(vbLf, Sesion.Mensajes))
+            Dim rango As DataRow = compras.CargarTarjetas(codigo).Rows(0)
+            Assert.Equal({"0007", "0009", "3"}, {CStr(rango("DesdeCodigo")), CStr(rango("HastaCodigo")), CStr(rango("Cantidad"))})
+            Assert.Equal("ESN-2201", CStr(compras.CargarDsn(codigo).Rows(0)("ESN")))
+            Assert.Equal(3D, CDec(Valor("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 2201 AND CODSUCURSAL = 2202")))
+            Assert.Equal(0D, CDec(Valor("SELECT ISNULL(SUM(CANTIDAD), 0) FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 2201 AND CODSUCURSAL = 1")))
+            Using lector As SqlDataReader = compras.drDetalle(codigo)
+                Assert.True(lector.Read())
+                Assert.Equal({"2202", "L-1", "31/12/2030"}, {CStr(lector("NUMSUCURSAL")), CStr(lector("LOTE")), CStr(lector("FECHAVCTO"))})
+            End Using
+            Dim borrada As Boolean
+            Sesion.Mensajes.Clear()
+            Sesion.Cerrar(Sub() borrada = compras.Eliminar(codigo, lineas, 1, 1, 1, 1, 1, "300", "1", "1", Today.ToShortDateString, "001-001-2201", ""))
+            Assert.True(borrada, String.Join(vbLf, Sesion.Mensajes))
+            Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM TPYSTOCK WHERE CODCOMPRA = " & codigo)))
+            Assert.Equal(0D, CDec(Valor("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 2201 AND CODSUCURSAL = 2202")))
+        End Using
+    End Sub
+
 End Class

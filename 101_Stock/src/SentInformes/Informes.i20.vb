@@ -404,5 +404,76 @@ Partial Public Class Informes
         Return Etiquetas("Etiqueta", lineas, desSucursal)
     End Function
 
+    ''' <summary>
+    ''' The purchase printed by the CompraCOPIA screens, which also name whether it shows its TPY
+    ''' cards, equipment, SIM cards and express load: the printed purchase of ImpCompra.
+    ''' </summary>
+    Public Function ImpCompra(ByVal codCompra As Long, ByVal decimales As Integer, ByVal tarjetas As String, ByVal esn As String, ByVal simcard As String, ByVal cargaExpres As String) As DataSet
+        Return ImpCompra(codCompra, decimales)
+    End Function
+
+    ''' <summary>
+    ''' The retention voucher of a purchase (Reportes.impRetencionCompraNF): Cabecera holds company,
+    ''' number, date, supplier, RUC and currency (Campo1-6) and the retained amount (Numero1); Detalle
+    ''' the invoice it retains on: number and date (Campo1-2), its total, VAT and the VAT retained (Numero1-3).
+    ''' </summary>
+    Public Function ImpRetencionCompra(ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codReten As Long, ByVal decimales As Integer) As DataSet
+        Dim cabecera As String = "SELECT @EMPRESADES AS Campo1, RTRIM(R.NUMRETEN) AS Campo2, CONVERT(VARCHAR(10), R.FECHA, 103) AS Campo3, " &
+              "RTRIM(RTRIM(P.APELLIDO) + ' ' + RTRIM(ISNULL(P.NOMBRE, ''))) AS Campo4, RTRIM(ISNULL(P.RUC, '')) AS Campo5, RTRIM(ISNULL(M.DESMONEDA, '')) AS Campo6, " &
+              "ROUND(R.IMPORTE, @DECIMALES) AS Numero1 FROM PAGORETENCION R LEFT JOIN PROVEEDOR P ON P.CODPROVEEDOR = R.CODPROVEEDOR " &
+              "LEFT JOIN MONEDA M ON M.CODMONEDA = R.CODMONEDA WHERE R.CODRETEN = @CODIGO"
+        Dim detalle As String = "SELECT RTRIM(C.NUMCOMPRA) AS Campo1, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS Campo2, ROUND(F.TOTALMR, @DECIMALES) AS Numero1, " &
+              "ROUND(F.IVAMR, @DECIMALES) AS Numero2, ROUND(F.IMPORTEIVA, @DECIMALES) AS Numero3 FROM PAGORETENFACTURA F INNER JOIN COMPRAS C ON C.CODCOMPRA = F.CODCOMPRA " &
+              "WHERE F.CODRETEN = @CODIGO"
+        Return Comprobante("", cabecera, detalle, codEmpresa, desEmpresa, "", codReten, decimales)
+    End Function
+
+    ''' <summary>The same retention voucher printed on the printer chosen, in the self-printer format.</summary>
+    Public Sub ImpTicketRetencionCompra(ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codReten As Long, ByVal decimales As Integer, ByVal impresora As String)
+        Imprimir(New Reportes.impRetencionCompraNF, ImpRetencionCompra(codEmpresa, desEmpresa, codReten, decimales), impresora)
+    End Sub
+
+    ''' <summary>
+    ''' The slip of a giro withdrawal (a purchase of voucher EX) on the ticket printer: the printed
+    ''' purchase of ImpCompra, with the name, identity card, RUC and reference of who withdraws it
+    ''' (Campo8-11), the voucher's number (Campo12) and the timbrado and its validity (Campo13-14).
+    ''' </summary>
+    Public Sub ImprimirBoletaGirosExtraccion(ByVal impresora As String, ByVal codCompra As Long, ByVal codSucursal As Long, ByVal cobrador As String, ByVal canDecimales As Integer,
+                                             ByVal codEmpresa As Long, ByVal vuelto As String, ByVal puerto As String, ByVal nroTimbrado As String, ByVal fechaValidez As String,
+                                             ByVal texto As String, ByVal nombres As String, ByVal cedula As String, ByVal ruc As String, ByVal referencia As String,
+                                             ByVal numero As String, ByVal otro As String)
+        Dim datos As DataSet = ImpCompra(codCompra, canDecimales)
+        Dim cabecera As DataTable = datos.Tables("Cabecera")
+        Dim valores() As String = {nombres, cedula, ruc, referencia, numero, nroTimbrado, fechaValidez}
+        For i As Integer = 0 To valores.Length - 1
+            If Not cabecera.Columns.Contains("Campo" & (8 + i)) Then cabecera.Columns.Add("Campo" & (8 + i), GetType(String))
+            For Each fila As DataRow In cabecera.Rows
+                fila("Campo" & (8 + i)) = If(valores(i), "")
+            Next
+        Next
+        Imprimir(New Reportes.impCompraCosto, datos, impresora)
+    End Sub
+
+    ''' <summary>
+    ''' The check of a purchase's load (Reportes.infControlCompraVerificacion): each line with its
+    ''' product, quantity, cost and amount in the purchase's currency, and the cost in the company's
+    ''' first currency at the rate given (cotizacion1).
+    ''' </summary>
+    Public Function infControlCargaComprasVerificacion(ByVal codCompra As Long, ByVal decimales As Integer, ByVal codMoneda As Object, ByVal cotizacion1 As String,
+                                                       ByVal cotizacion2 As String, ByVal tipo As Integer) As DataSet
+        Return LlenarInforme("ControlCompraVerificacion", "SELECT RTRIM(C.NUMCOMPRA) AS NUMCOMPRA, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS FECHACOMPRA, " &
+            "RTRIM(RTRIM(P.APELLIDO) + ' ' + RTRIM(ISNULL(P.NOMBRE, ''))) AS PROVEEDOR, RTRIM(PR.CODIGOBARRA) AS CODIGOBARRA, RTRIM(PR.DESPRODUCTO) AS DESPRODUCTO, " &
+            "D.CANTIDADCOMPRA AS CANTIDAD, ROUND(D.COSTOBRUTO, @DECIMALES) AS COSTO, ROUND(D.CANTIDADCOMPRA * D.COSTOBRUTO, @DECIMALES) AS IMPORTE, " &
+            "ROUND(D.COSTOBRUTO * @COTIZACION, @DECIMALES) AS COSTOLOCAL FROM COMPRAS C INNER JOIN COMPRASDETALLE D ON D.CODCOMPRA = C.CODCOMPRA " &
+            "INNER JOIN PRODUCTOS PR ON PR.CODPRODUCTO = D.CODPRODUCTO INNER JOIN PROVEEDOR P ON P.CODPROVEEDOR = C.CODPROVEEDOR " &
+            "WHERE C.CODCOMPRA = @CODIGO ORDER BY D.LINEANUMERO", "@CODIGO", codCompra, "@DECIMALES", decimales, "@COTIZACION", Val(Replace(Replace(cotizacion1, ".", ""), ",", ".")))
+    End Function
+
+    Private Shared Sub Imprimir(ByVal reporte As CrystalDecisions.CrystalReports.Engine.ReportDocument, ByVal datos As DataSet, ByVal impresora As String)
+        reporte.SetDataSource(datos)
+        reporte.PrintOptions.PrinterName = impresora
+        reporte.PrintToPrinter(1, False, 0, 0)
+    End Sub
+
 End Class
 End Namespace

@@ -5,6 +5,9 @@ Imports System.Xml
 Namespace Stock
 Partial Module Principal
 
+    ''' <summary>The branch of the purchase that a CompraCOPIA screen shows or saves last.</summary>
+    Public COD_SUCURSAL As Long
+
     ''' <summary>
     ''' The date a new document starts with (the purchase by group, the debit notes): the day of the
     ''' session's computer, as the other screens fill their dates.
