@@ -1249,5 +1249,59 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Etiquetas de clientes "
+
+    ''' <summary>
+    ''' Etiquetas de Clientes: the address labels of the customers (C) that condicion names (their
+    ''' numbers joined by OR; all of the company when it is empty), in the screen's order.
+    ''' </summary>
+    Public Function infEtiquetas(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                 ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                 ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                 ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                 ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal ordenNum As Byte, ByVal tipo As Byte) As DataSet
+        Return LlenarInforme("Etiquetas", "SELECT RTRIM(C.NUMCLIENTE) AS NUMCLIENTE, ISNULL(RTRIM(C.NOMBRE), '') AS NOMBRE, " &
+            "LTRIM(ISNULL(RTRIM(C.APELLIDO), '') + ' ' + ISNULL(RTRIM(C.NOMBRE), '')) AS DESCLIENTE, ISNULL(RTRIM(C.RUC), '') AS RUC, ISNULL(RTRIM(C.DIRECCION), '') AS DIRECCION, " &
+            "ISNULL(RTRIM(C.TELEFONO), '') AS TELEFONO, ISNULL(RTRIM(CI.DESCIUDAD), '') AS DESCIUDAD FROM CLIENTES C LEFT JOIN CIUDAD CI ON CI.CODCIUDAD = C.CODCIUDAD " &
+            "WHERE C.CODEMPRESA = @EMPRESA " & If(condicion = "", "", "AND (" & condicion & ") ") & Ordenado("NUMCLIENTE", orden), "TIPO", CInt(tipo))
+    End Function
+
+#End Region
+
+#Region " Errores de depósito "
+
+    ''' <summary>
+    ''' Errores de Depósito: the errors found when checking the sales (V) out of the warehouse
+    ''' (DE, DEPOSITOERROR: the sale's preparer PR and controller CN, customer C) of the ranges of
+    ''' condicion; in detail a row a product wrong (DEPOSITOERRORDETALLE), in summary (resumen) how
+    ''' many errors each preparer and controller made.
+    ''' </summary>
+    Public Function infRangoDepositoErrores(ByVal condicion As String, ByVal desPreparadorDesde As String, ByVal desPreparadorHasta As String, ByVal desControladorDesde As String,
+                                            ByVal desControladorHasta As String, ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal ventaDesde As String,
+                                            ByVal ventaHasta As String, ByVal errorDesde As String, ByVal errorHasta As String, ByVal ventaFechaDesde As String,
+                                            ByVal ventaFechaHasta As String, ByVal codEmpresa As Long, ByVal resumen As Boolean) As DataSet
+        Dim desde As String = "FROM DEPOSITOERROR DE INNER JOIN VENTAS V ON V.CODVENTA = DE.CODVENTA LEFT JOIN PREPARADOR PR ON PR.CODPREPARADOR = V.CODPREPARADOR " &
+            "LEFT JOIN CONTROLADOR CN ON CN.CODCONTROLADOR = V.CODCONTROLADOR LEFT JOIN CLIENTES C ON C.CODCLIENTE = V.CODCLIENTE "
+        Dim donde As String = "WHERE V.CODEMPRESA = @EMPRESA " & condicion
+        Dim personas As String = "ISNULL(RTRIM(PR.NUMPREPARADOR), '') AS NUMPREPARADOR, ISNULL(RTRIM(PR.DESPREPARADOR), '') AS DESPREPARADOR, " &
+            "ISNULL(RTRIM(CN.NUMCONTROLADOR), '') AS NUMCONTROLADOR, ISNULL(RTRIM(CN.DESCONTROLADOR), '') AS DESCONTROLADOR"
+        Dim consulta As String
+        If resumen Then
+            consulta = "SELECT NUMPREPARADOR, DESPREPARADOR, NUMCONTROLADOR, DESCONTROLADOR, COUNT(*) AS ERRORES FROM (SELECT " & personas & " " & desde & donde &
+                ") X GROUP BY NUMPREPARADOR, DESPREPARADOR, NUMCONTROLADOR, DESCONTROLADOR ORDER BY NUMPREPARADOR, NUMCONTROLADOR"
+        Else
+            consulta = "SELECT " & personas & ", RTRIM(V.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, " &
+                "CONVERT(VARCHAR(10), DE.FECHAERROR, 103) AS FECHAERROR, LTRIM(RTRIM(ISNULL(C.APELLIDO, '')) + ' ' + RTRIM(ISNULL(C.NOMBRE, ''))) AS CLIENTE, " &
+                "ISNULL(RTRIM(P.CODIGOBARRA), '') AS CODIGOBARRA, ISNULL(RTRIM(DD.DESCRIPCION), RTRIM(P.DESPRODUCTO)) AS DESCRIPCION, ISNULL(DD.CANTIDAD, 0) AS CANTIDAD " & desde &
+                "LEFT JOIN DEPOSITOERRORDETALLE DD ON DD.CODDEPOSITOERROR = DE.CODDEPOSITOERROR LEFT JOIN PRODUCTOS P ON P.CODPRODUCTO = DD.CODPRODUCTO " & donde &
+                " ORDER BY NUMPREPARADOR, DE.FECHAERROR, NUMVENTA"
+        End If
+        Return LlenarInforme("DepositoErrores", consulta, "DESDEPREPARADOR", desPreparadorDesde, "HASTAPREPARADOR", desPreparadorHasta, "DESDECONTROLADOR", desControladorDesde,
+                             "HASTACONTROLADOR", desControladorHasta, "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "DESDEVENTA", ventaDesde, "HASTAVENTA", ventaHasta,
+                             "FECHADESDE", errorDesde, "FECHAHASTA", errorHasta, "VENTADESDE", ventaFechaDesde, "VENTAHASTA", ventaFechaHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
