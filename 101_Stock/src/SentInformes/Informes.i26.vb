@@ -1303,5 +1303,75 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Resumen de ventas por proveedor y laboratorio "
+
+    ''' <summary>
+    ''' Resumen de Ventas por Proveedor y Laboratorio: what the sales (V) of the branches (S),
+    ''' currencies (M), voucher types (TC), dates and form of payment of condiciones sold of the
+    ''' products of each supplier (PR, of condicionesProv) and laboratory (L, of condicionesLab),
+    ''' in the report's currency.
+    ''' </summary>
+    Public Function infResumenVentasProvLab(ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                            ByVal proveedorDesde As String, ByVal proveedorHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String,
+                                            ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desComprobanteDesde As String, ByVal desComprobanteHasta As String,
+                                            ByVal moneda As Long, ByVal numMoneda As String, ByVal desMoneda As String, ByVal cotizacion As Decimal, ByVal decimales As Integer,
+                                            ByVal condiciones As String, ByVal desMonedaDesde As String, ByVal desMonedaHasta As String, ByVal modalidadPago As Byte,
+                                            ByVal laboratorioDesde As String, ByVal laboratorioHasta As String, ByVal desLaboratorioDesde As String, ByVal desLaboratorioHasta As String,
+                                            ByVal condicionesProv As String, ByVal condicionesLab As String) As DataSet
+        Return LlenarInforme("ResumenVentasProvLab", "SELECT NUMPROVEEDOR, PROVEEDOR, NUMLABORATORIO, DESLABORATORIO, SUM(CANTIDAD) AS CANTIDAD, SUM(IMPORTE) AS IMPORTE FROM (" &
+            "SELECT ISNULL(RTRIM(PR.NUMPROVEEDOR), '') AS NUMPROVEEDOR, LTRIM(ISNULL(RTRIM(PR.NOMBRE), '') + ' ' + ISNULL(RTRIM(PR.APELLIDO), '')) AS PROVEEDOR, " &
+            "ISNULL(RTRIM(L.NUMLABORATORIO), '') AS NUMLABORATORIO, ISNULL(RTRIM(L.DESLABORATORIO), '') AS DESLABORATORIO, ISNULL(D.CANTIDADVENTA, 0) AS CANTIDAD, " &
+            EnMoneda("ISNULL(D.CANTIDADVENTA, 0) * ISNULL(D.PRECIOVENTANETO, 0)", "V") & " AS IMPORTE FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN MONEDA M ON M.CODMONEDA = V.CODMONEDA " &
+            "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE LEFT JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = P.CODPROVEEDOR " &
+            "LEFT JOIN LABORATORIO L ON L.CODLABORATORIO = P.CODLABORATORIO WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 1 " & condiciones & condicionesProv & condicionesLab &
+            ") X GROUP BY NUMPROVEEDOR, PROVEEDOR, NUMLABORATORIO, DESLABORATORIO ORDER BY NUMPROVEEDOR, NUMLABORATORIO",
+            ConMoneda(moneda, CStr(cotizacion), decimales, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+                      "DESDEPROVEEDOR", desProveedorDesde, "HASTAPROVEEDOR", desProveedorHasta, "DESDELABORATORIO", desLaboratorioDesde, "HASTALABORATORIO", desLaboratorioHasta,
+                      "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta))
+    End Function
+
+#End Region
+
+#Region " Resumen de ventas general "
+
+    ''' <summary>
+    ''' Resumen de Ventas General (its Excel sheet): for each product, and each seller, zone and
+    ''' customer where vend, zona and cli are 1, and each month of the dates, the units and amount
+    ''' sold (the sales of condiciones: S, C, VE, MC, PR) less those returned (condiciones2: S2, CL2,
+    ''' VE2, MC2, PR2); table Detalle, Campo1 to Campo6 the group's columns, Campo7 the month,
+    ''' Campo8 the units, Campo9 the amount, Campo10 the group's key.
+    ''' </summary>
+    Public Function infRangoResumenVentasGeneral(ByVal decimales As Integer, ByVal sucursalDesde As String, ByVal desSucursalDesde As String, ByVal sucursalHasta As String,
+                                                 ByVal desSucursalHasta As String, ByVal clienteDesde As String, ByVal desClienteDesde As String, ByVal clienteHasta As String,
+                                                 ByVal desClienteHasta As String, ByVal vendedorDesde As String, ByVal desVendedorDesde As String, ByVal vendedorHasta As String,
+                                                 ByVal desVendedorHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal marcaDesde As String,
+                                                 ByVal desMarcaDesde As String, ByVal marcaHasta As String, ByVal desMarcaHasta As String, ByVal proveedorDesde As String,
+                                                 ByVal desProveedorDesde As String, ByVal proveedorHasta As String, ByVal desProveedorHasta As String, ByVal condiciones As String,
+                                                 ByVal condiciones2 As String, ByVal vend As Integer, ByVal zona As Integer, ByVal cli As Integer) As DataSet
+        Dim vendedor As String = If(vend = 1, "ISNULL(RTRIM(VE.DESVENDEDOR), '')", "''")
+        Dim zonas As String = If(zona = 1, "ISNULL(RTRIM(Z.DESZONA), '')", "''")
+        Dim cliente As String = If(cli = 1, "LTRIM(RTRIM(ISNULL(C.APELLIDO, '')) + ' ' + RTRIM(ISNULL(C.NOMBRE, '')))", "''")
+        Dim lineas = Function(documento As String, detalle As String, fecha As String, cantidad As String, precio As String, sufijo As String, condicion As String, signo As String) _
+            "SELECT RTRIM(P.CODIGOBARRA) AS Campo1, " & vendedor.Replace("VE.", "VE" & sufijo & ".") & " AS Campo2, " & zonas.Replace("Z.", "Z" & sufijo & ".") & " AS Campo3, " &
+            cliente.Replace("C.", If(sufijo = "", "C.", "CL2.")) & " AS Campo4, ISNULL(RTRIM(F.DESFAMILIA), '') AS Campo5, RTRIM(P.DESPRODUCTO) AS Campo6, MONTH(D." & fecha & ") AS Campo7, " &
+            signo & "ISNULL(L." & cantidad & ", 0) AS UNIDADES, " & signo & "ISNULL(L." & cantidad & ", 0) * ISNULL(L." & precio & ", 0) AS MONTO " &
+            "FROM " & documento & " D INNER JOIN " & detalle & " L ON L.COD" & If(sufijo = "", "VENTA = D.CODVENTA", "DEVOLUCION = D.CODDEVOLUCION") &
+            " INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = L.CODPRODUCTO INNER JOIN SUCURSAL S" & sufijo & " ON S" & sufijo & ".CODSUCURSAL = D.CODSUCURSAL " &
+            "LEFT JOIN CLIENTES " & If(sufijo = "", "C", "CL2") & " ON " & If(sufijo = "", "C", "CL2") & ".CODCLIENTE = D.CODCLIENTE " &
+            "LEFT JOIN ZONA Z" & sufijo & " ON Z" & sufijo & ".CODZONA = " & If(sufijo = "", "C", "CL2") & ".CODZONA LEFT JOIN VENDEDOR VE" & sufijo & " ON VE" & sufijo & ".CODVENDEDOR = D.CODVENDEDOR " &
+            "LEFT JOIN MARCA MC" & sufijo & " ON MC" & sufijo & ".CODMARCA = P.CODMARCA LEFT JOIN PROVEEDOR PR" & sufijo & " ON PR" & sufijo & ".CODPROVEEDOR = P.CODPROVEEDOR " &
+            "LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA WHERE D.CODEMPRESA = @EMPRESA AND ISNULL(D.ESTADO, 0) <> 1 AND (@DESDE IS NULL OR D." & fecha & " >= @DESDE) " &
+            "AND (@HASTA IS NULL OR D." & fecha & " < DATEADD(DAY, 1, @HASTA)) " & condicion
+        Return LlenarInforme("Detalle", "SELECT Campo1, Campo2, Campo3, Campo4, Campo5, Campo6, Campo7, ROUND(SUM(UNIDADES), 2) AS Campo8, " &
+            "ROUND(SUM(MONTO), @DECIMALES) AS Campo9, Campo2 + '|' + Campo3 + '|' + Campo4 + '|' + Campo1 AS Campo10 FROM (" &
+            lineas("VENTAS", "VENTASDETALLE", "FECHAVENTA", "CANTIDADVENTA", "PRECIOVENTANETO", "", condiciones, "") & " UNION ALL " &
+            lineas("DEVOLUCION", "DEVOLUCIONDETALLE", "FECHADEVOLUCION", "CANTIDADDEVUELTA", "PRECIONETO", "2", condiciones2, "-") &
+            ") X GROUP BY Campo1, Campo2, Campo3, Campo4, Campo5, Campo6, Campo7 ORDER BY Campo10, Campo7",
+            "@DECIMALES", decimales, "@DESDE", Fecha(fechaDesde), "@HASTA", Fecha(fechaHasta), "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
