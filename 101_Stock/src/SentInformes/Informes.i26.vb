@@ -1373,5 +1373,28 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Compras realizadas por los clientes "
+
+    ''' <summary>
+    ''' Compras Realizadas: the purchases that the customers (CL, of an agreement company) made, the
+    ''' sales (V) of the branches (S), sellers (VN) and dates of condicionesCliente, in the report's
+    ''' currency; with resumen 1 a row a customer, else a row a sale.
+    ''' </summary>
+    Public Function InfComprasRealizadas(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal desEmpresaConvenio As String,
+                                         ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMoneda As String, ByVal condiciones1 As String,
+                                         ByVal condiciones2 As String, ByVal condicionesCliente As String, ByVal moneda As Object, ByVal cotizacion As String,
+                                         ByVal decimales As Integer, ByVal resEmpresa As Integer, ByVal resTitulo As Integer, ByVal resumen As Integer) As DataSet
+        Dim ventas As String = "SELECT RTRIM(CL.NUMCLIENTE) AS NUMCLIENTE, LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, " &
+            "RTRIM(V.NUMVENTA) AS NUMVENTA, V.FECHAVENTA AS FECHAORDEN, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, " & EnMoneda("ISNULL(V.TOTALVENTA, 0)", "V") & " AS TOTAL " &
+            "FROM VENTAS V INNER JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "LEFT JOIN VENDEDOR VN ON VN.CODVENDEDOR = V.CODVENDEDOR WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 1 " & condiciones1 & condiciones2 & condicionesCliente
+        Return LlenarInforme("ComprasRealizadas", If(resumen = 1, "SELECT NUMCLIENTE, CLIENTE, COUNT(*) AS COMPRAS, SUM(TOTAL) AS TOTAL FROM (" & ventas &
+            ") X GROUP BY NUMCLIENTE, CLIENTE ORDER BY NUMCLIENTE", ventas & " ORDER BY NUMCLIENTE, FECHAORDEN"),
+            ConMoneda(moneda, cotizacion, decimales, "MONEDA", desMoneda, "EMPRESACONVENIO", desEmpresaConvenio, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta,
+                      "RESEMPRESA", resEmpresa, "RESTITULO", resTitulo, "RESUMEN", resumen))
+    End Function
+
+#End Region
+
 End Class
 End Namespace
