@@ -480,7 +480,7 @@ Partial Public Class VentasPuntoCambio
                 For l = 0 To detVentasPunto.Rows.Count - 1
                     detVentasPunto.Rows(l).Item("Lin") = l + 1  'actualizar numero de linea
                 Next
-                EstadoDetalle = Estado.Normal
+                EstadoDetalle = 0
                 MakeTotales()
                 ' The currency and groups are re-enabled only once the invoice has no lines. While
                 ' any line exists, the currency stays fixed.

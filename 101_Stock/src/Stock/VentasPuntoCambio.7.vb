@@ -75,7 +75,7 @@ Partial Public Class VentasPuntoCambio
             TextBox12.DataBindings.Add(New Binding("Text", Ds, "Table.CODIVA"))
             ' This reads the code the binding just put into TextBox12, so it must come after the
             ' Add.
-            Dsdos = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text), Principal.EmpCodigo)
+            Dsdos = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), Principal.EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", Dsdos, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", Dsdos, "Table.COHEFICIENTE"))
 

@@ -59,7 +59,7 @@ Partial Public Class VentasPuntoCambio
                 TextBox9.Tag = codproducto
                 ds1.Dispose()
                 ds1.Clear()
-                ds1 = Productos_Datos(codproducto, EmpCodigo, TextBox17.Tag, tipocliente, TextBox6.Tag)
+                ds1 = sentVentasPunto.Productos_Datos(codproducto, EmpCodigo, TextBox17.Tag, tipocliente, TextBox6.Tag)
                 ' Each scan binds afresh, and a second binding to the same property throws, so old
                 ' bindings are cleared first. They are cleared again right after, and TextoSQL
                 ' below reformats the values left in the boxes.
@@ -125,7 +125,7 @@ Partial Public Class VentasPuntoCambio
                     TxtMoneda3.Text = 0
                 End If
                 Dim respPermiteStockNegativo As String = "999"
-                dr = Producto_Sucursal(TextBox9.Tag, SucCodigo)
+                dr = sentVentasPunto.Producto_Sucursal(TextBox9.Tag, SucCodigo)
                 Dim Cantidadventas As Decimal
                 Dim cantProducto As Decimal
                 Cantidadventas = TxtMoneda3.Text
