@@ -144,5 +144,146 @@ Partial Public Class Informes
             "NUMEROHASTA", numeroHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
     End Function
 
+#Region " Reposición Nueva "
+
+    ''' <summary>The replenishment order's lines to buy (the products no branch can transfer; TRANSFERIBLE empty), printed as ImpOrdenReposicion lays them out.</summary>
+    Public Function ImpOrdenReposicionPos(ByVal codReposicion As Long, ByVal canDecimales As Integer) As DataSet
+        Return ImpOrdenReposicion(codReposicion, canDecimales, "D.TRANSFERIBLE IS NULL")
+    End Function
+
+    ''' <summary>The replenishment order's lines that branches can transfer (TRANSFERIBLE set): the excess at the chain's level.</summary>
+    Public Function ImpOrdenReposicionNeg(ByVal codReposicion As Long, ByVal canDecimales As Integer) As DataSet
+        Return ImpOrdenReposicion(codReposicion, canDecimales, "D.TRANSFERIBLE IS NOT NULL")
+    End Function
+
+    ''' <summary>
+    ''' A replenishment order (ORDENREPOSICION) printed: Cabecera holds company, branch, voucher, number, date,
+    ''' supplier and observation (Campo1-7) and the total at last cost (Numero1); Detalle a row a line of the
+    ''' filter (barcode, description; ordered quantity, last cost, amount, stock and its days), rounded to canDecimales.
+    ''' </summary>
+    Private Function ImpOrdenReposicion(ByVal codReposicion As Long, ByVal canDecimales As Integer, ByVal filtro As String) As DataSet
+        Dim cabecera As String = "SELECT @EMPRESADES AS Campo1, RTRIM(S.DESSUCURSAL) AS Campo2, RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS Campo3, RTRIM(R.NUMREPOSICION) AS Campo4, " &
+               "CONVERT(VARCHAR(10), R.FECHAREPOSICION, 103) AS Campo5, RTRIM(ISNULL(PV.APELLIDO, '')) + ' ' + RTRIM(ISNULL(PV.NOMBRE, '')) AS Campo6, RTRIM(ISNULL(R.OBSERVACION, '')) AS Campo7, " &
+               "(SELECT ROUND(ISNULL(SUM(D.CANTPEDIDO * ISNULL(D.COSTOULTIMO, 0)), 0), @DECIMALES) FROM ORDENREPOSICIONDETALLE D WHERE D.CODREPOSICION = R.CODREPOSICION AND " & filtro & ") AS Numero1 " &
+               "FROM ORDENREPOSICION R LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = R.CODSUCURSAL LEFT JOIN PROVEEDOR PV ON PV.CODPROVEEDOR = R.CODPROVEEDOR " &
+               "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = R.CODCOMPROBANTE WHERE R.CODREPOSICION = @CODIGO AND R.CODEMPRESA = @EMPRESA"
+        Dim detalle As String = "SELECT RTRIM(P.CODIGOBARRA) AS Campo1, RTRIM(P.DESPRODUCTO) AS Campo2, ISNULL(D.CANTPEDIDO, 0) AS Numero1, ROUND(ISNULL(D.COSTOULTIMO, 0), @DECIMALES) AS Numero2, " &
+               "ROUND(ISNULL(D.CANTPEDIDO, 0) * ISNULL(D.COSTOULTIMO, 0), @DECIMALES) AS Numero3, ISNULL(D.CANTSTOCK, 0) AS Numero4, ISNULL(D.STOCKDIAS, 0) AS Numero5 " &
+               "FROM ORDENREPOSICIONDETALLE D INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE D.CODREPOSICION = @CODIGO AND " & filtro & " ORDER BY D.LINEANUMERO"
+        Return Comprobante("", cabecera, detalle, empCodigo, Empresa(empCodigo), "", codReposicion, canDecimales)
+    End Function
+
+    ''' <summary>The transfers that the automatic replenishment will make: the branches' shares that have stock to spare (TRANSFERIBLE 1).</summary>
+    Public Function infTransferenciasArealizar(ByVal codReposicion As Long) As DataSet
+        Return ReposicionPorSucursal("TransferenciasArealizar", codReposicion, "RDS.TRANSFERIBLE = 1")
+    End Function
+
+    ''' <summary>What the branches will receive: their shares that lack stock (TRANSFERIBLE 0) with a quantity ordered.</summary>
+    Public Function infTransferenciasArecibir(ByVal codReposicion As Long) As DataSet
+        Return ReposicionPorSucursal("TransferenciasArecibir", codReposicion, "RDS.TRANSFERIBLE = 0 AND ISNULL(RDS.CANTPEDIDO, 0) > 0")
+    End Function
+
+    ''' <summary>The branches' detail of a replenishment (all their shares) under the number, date and supplier that the screen shows.</summary>
+    Public Function infPedidoReposicionNuevo(ByVal codigo As Object, ByVal numero As String, ByVal fecha As String, ByVal proveedor As String) As DataSet
+        Dim cabecera As New DataTable
+        For Each columna As String In {"NUMERO", "FECHA", "PROVEEDOR"}
+            cabecera.Columns.Add(columna, GetType(String))
+        Next
+        cabecera.Rows.Add(numero, fecha, proveedor)
+        Return Hoja(cabecera, ReposicionPorSucursal("DETALLE", CLng(Val(codigo & "")), "1 = 1").Tables(0))
+    End Function
+
+    ''' <summary>
+    ''' The branches' shares of a replenishment order (ORDENREPOSICIONDETSUCURSAL) of the filter: branch, product,
+    ''' stock, its days, quantity ordered and what is left of it, whether it can be transferred.
+    ''' </summary>
+    Private Function ReposicionPorSucursal(ByVal tabla As String, ByVal codReposicion As Long, ByVal filtro As String) As DataSet
+        Return LlenarInforme(tabla, "SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS SUCURSAL, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, " &
+            "ISNULL(RDS.CANTSTOCK, 0) AS CANTSTOCK, ISNULL(RDS.STOCKDIAS, 0) AS STOCKDIAS, ISNULL(RDS.CANTPEDIDO, 0) AS CANTPEDIDO, ISNULL(RDS.SALDO, 0) AS SALDO, " &
+            "ISNULL(RDS.TRANSFERIBLE, 0) AS TRANSFERIBLE, ISNULL(RDS.COSTOULTIMO, 0) AS COSTOULTIMO, RTRIM(R.NUMREPOSICION) AS NUMREPOSICION " &
+            "FROM ORDENREPOSICIONDETSUCURSAL RDS INNER JOIN ORDENREPOSICION R ON R.CODREPOSICION = RDS.CODREPOSICION INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = RDS.CODPRODUCTO " &
+            "LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = RDS.CODSUCURSAL WHERE RDS.CODREPOSICION = @CODIGO AND R.CODEMPRESA = @EMPRESA AND " & filtro &
+            " ORDER BY S.NUMSUCURSAL, P.DESPRODUCTO", "@CODIGO", codReposicion)
+    End Function
+
+    ''' <summary>
+    ''' The products to replenish from the sales of the dates (JalvoTec.Reposicion.ReposicionPositivo, with the
+    ''' stock days to keep and the sales' condition) under the dates, days and supplier that the screen shows.
+    ''' </summary>
+    Public Function infReposicionPositivo(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal diasStock As String, ByVal proveedor As String,
+                                          ByVal condicionesVentas As String) As DataSet
+        Dim cabecera As New DataTable
+        For Each columna As String In {"FECHADESDE", "FECHAHASTA", "DIASSTOCK", "PROVEEDOR"}
+            cabecera.Columns.Add(columna, GetType(String))
+        Next
+        cabecera.Rows.Add(fechaDesde, fechaHasta, diasStock, proveedor)
+        Return Hoja(cabecera, New JalvoTec.Reposicion().ReposicionPositivo(fechaDesde, fechaHasta, diasStock, condicionesVentas))
+    End Function
+
+#End Region
+
+    ''' <summary>
+    ''' The electronic delivery note of that number and sale, reprinted (Reimpresión de Remisión): the note
+    ''' (REMISION) printed as ImpEntregaMercaderiaElectronico prints it, with its own stamp and the copy given.
+    ''' </summary>
+    Public Function ImpEntregaMercaderiaElectronico(ByVal esquema As String, ByVal codEmpresa As Long, ByVal numRemision As String, ByVal copia As Integer, ByVal codVenta As Long) As DataSet
+        Dim codRemision As Long = CLng(Val(Escalar("SELECT MAX(CODREMISION) FROM REMISION WHERE CODEMPRESA = @EMPRESA AND CODVENTA = @CODIGO AND RTRIM(NUMREMISION) = @NUMERO",
+                                                   codVenta, "@EMPRESA", CStr(codEmpresa), "@NUMERO", Trim(numRemision))))
+        Dim timbrado As String = Escalar("SELECT RTRIM(NROTIMBRADO) FROM REMISION WHERE CODREMISION = @CODIGO", codRemision)
+        Return ImpEntregaMercaderiaElectronico(esquema, codEmpresa, Empresa(codEmpresa), numRemision, "", Nothing, "", timbrado, "", "", "", CStr(copia), codRemision, "", "", 0, 1)
+    End Function
+
+#Region " Recibo de Mercaderías por Remisión "
+
+    ''' <summary>
+    ''' The lines of the purchases' delivery notes (REMISIONCOMPRAS) of the screen's condition on the notes (its
+    ''' columns unqualified), with their branch, supplier, purchase and product; the ranges typed head the listing.
+    ''' </summary>
+    Public Function infControlCargaRemisionCompra(ByVal moneda As Object, ByVal desMoneda As String, ByVal cotizacion As String, ByVal decimales As Integer,
+                                                  ByVal sucursalDesde As String, ByVal desSucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalHasta As String,
+                                                  ByVal proveedorDesde As String, ByVal desProveedorDesde As String, ByVal proveedorHasta As String, ByVal desProveedorHasta As String,
+                                                  ByVal comprobanteDesde As String, ByVal desComprobanteDesde As String, ByVal comprobanteHasta As String, ByVal desComprobanteHasta As String,
+                                                  ByVal numeroDesde As String, ByVal numeroHasta As String, ByVal productoDesde As String, ByVal desProductoDesde As String,
+                                                  ByVal productoHasta As String, ByVal desProductoHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                  ByVal condiciones As String, ByVal tipoReporte As Integer) As DataSet
+        Return LlenarInforme("ControlCargaRemisionCompra", "SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(R.NUMREMISION) AS NUMREMISION, " &
+            "CONVERT(VARCHAR(10), R.FECHARECEPCION, 103) AS FECHARECEPCION, RTRIM(ISNULL(PV.NUMPROVEEDOR, '')) AS NUMPROVEEDOR, " &
+            "RTRIM(ISNULL(PV.APELLIDO, '')) + ' ' + RTRIM(ISNULL(PV.NOMBRE, '')) AS PROVEEDOR, RTRIM(ISNULL(C.NUMCOMPRA, '')) AS NUMCOMPRA, " &
+            "RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, ROUND(ISNULL(D.CANTIDAD, 0), @DECIMALES) AS CANTIDAD " &
+            "FROM REMISIONCOMPRAS R INNER JOIN REMISIONCOMPRASDETALLE D ON D.CODREMISIONCOMPRA = R.CODREMISIONCOMPRA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = R.CODSUCURSAL LEFT JOIN PROVEEDOR PV ON PV.CODPROVEEDOR = R.CODPROVEEDOR LEFT JOIN COMPRAS C ON C.CODCOMPRA = R.CODCOMPRA " &
+            "WHERE R.CODEMPRESA = @EMPRESA AND R.CODREMISIONCOMPRA IN (SELECT CODREMISIONCOMPRA FROM REMISIONCOMPRAS WHERE CODEMPRESA = @EMPRESA " & condiciones & ") " &
+            "ORDER BY S.NUMSUCURSAL, R.NUMREMISION, D.LINEANUMERO",
+            "@DECIMALES", decimales, "MONEDA", desMoneda, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDEPROVEEDOR", desProveedorDesde,
+            "HASTAPROVEEDOR", desProveedorHasta, "DESDECOMPROBANTE", desComprobanteDesde, "HASTACOMPROBANTE", desComprobanteHasta, "NUMERODESDE", numeroDesde,
+            "NUMEROHASTA", numeroHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>
+    ''' A purchase's delivery note printed in the delivery notes' layout: the note of that code, else the company's
+    ''' last of that number and reception date; the supplier stands where a sale's customer does and the purchase's
+    ''' number where the sale's, with the note's voucher type (numComprobante) and the purchase's (codComprobante).
+    ''' </summary>
+    Public Function ImprimirRemisionCompras(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal numRemision As String,
+                                            ByVal numComprobante As String, ByVal codComprobante As Long, ByVal fecha As String, ByVal codRemision As Long) As DataSet
+        If codRemision = 0 Then
+            codRemision = CLng(Val(Escalar("SELECT MAX(CODREMISIONCOMPRA) FROM REMISIONCOMPRAS WHERE CODEMPRESA = @CODIGO AND RTRIM(NUMREMISION) = @NUMERO " &
+                                           "AND CONVERT(VARCHAR(10), FECHARECEPCION, 103) = @FECHA", codEmpresa, "@NUMERO", Trim(numRemision), "@FECHA", Trim(fecha))))
+        End If
+        Dim cabecera As String = "SELECT @EMPRESADES AS Campo1, RTRIM(ISNULL(S.DESSUCURSAL, '')) AS Campo2, RTRIM(R.NUMREMISION) AS Campo3, " &
+              "CONVERT(VARCHAR(10), R.FECHARECEPCION, 103) AS Campo4, CONVERT(VARCHAR(10), R.FECHATERMINO, 103) AS Campo5, " &
+              "RTRIM(ISNULL(PV.APELLIDO, '')) + ' ' + RTRIM(ISNULL(PV.NOMBRE, '')) AS Campo6, RTRIM(ISNULL(PV.RUC, '')) AS Campo7, RTRIM(ISNULL(R.OBSERVACION, '')) AS Campo8, " &
+              "RTRIM(ISNULL(C.NUMCOMPRA, '')) AS Campo9, RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS Campo10, RTRIM(ISNULL(TR.DESCOMPROBANTE, '')) AS Campo11, " &
+              "RTRIM(ISNULL(R.NROTIMBRADO, '')) AS Campo14 FROM REMISIONCOMPRAS R LEFT JOIN COMPRAS C ON C.CODCOMPRA = R.CODCOMPRA " &
+              "LEFT JOIN PROVEEDOR PV ON PV.CODPROVEEDOR = R.CODPROVEEDOR LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = R.CODSUCURSAL " &
+              "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = @COMPRA LEFT JOIN TIPOCOMPROBANTE TR ON TR.CODCOMPROBANTE = R.CODCOMPROBANTE " &
+              "WHERE R.CODREMISIONCOMPRA = @CODIGO AND R.CODEMPRESA = @EMPRESA"
+        Dim detalle As String = "SELECT RTRIM(P.CODIGOBARRA) AS Campo1, RTRIM(P.DESPRODUCTO) AS Campo2, D.CANTIDAD AS Numero1 FROM REMISIONCOMPRASDETALLE D " &
+              "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE D.CODREMISIONCOMPRA = @CODIGO ORDER BY D.LINEANUMERO"
+        Return Comprobante(esquema, cabecera, detalle, codEmpresa, desEmpresa, "", codRemision, 0, "@COMPRA", CStr(codComprobante))
+    End Function
+
+#End Region
+
 End Class
 End Namespace
