@@ -41,5 +41,24 @@ Partial Public Class Informes
         ImprimirTicket_NUEVO(impresora, codVenta, codSucursal, cobrador, canDecimales, codEmpresa, vuelto, totalCobrado, puerto, nroTimbrado, fechaValidez, texto:=texto)
     End Sub
 
+    ''' <summary>
+    ''' The net sale's invoice: ImpFactura2 (the sale's invoice with the amount in words); the
+    ''' layout's file and the copy flag the screen hands in are not used.
+    ''' </summary>
+    Public Function ImpfacturaPelrevikNETO(ByVal rutaEsquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal desSucursal As String,
+                                           ByVal codVenta As Long, ByVal canDecimales As Integer, ByVal letras As String, ByVal original As Object) As DataSet
+        Return ImpFactura2(codVenta, canDecimales, letras, True, 1)
+    End Function
+
+    ''' <summary>
+    ''' The self-printed invoice: ImpfacturaautoimpresorDE with the timbrado, its start and end of
+    ''' validity and the copy number the screen prints.
+    ''' </summary>
+    Public Function Impfacturaautoimpresorfinal2(ByVal rutaEsquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal desSucursal As String,
+                                                 ByVal codVenta As Long, ByVal canDecimales As Integer, ByVal letras As String, ByVal original As Object, ByVal timbrado As String,
+                                                 ByVal habTimbrado As String, ByVal inicioVigencia As String, ByVal finVigencia As String, ByVal copia As Integer, ByVal texto As String) As DataSet
+        Return ImpfacturaautoimpresorDE(Esquema(), codEmpresa, desEmpresa, codSucursal, desSucursal, codVenta, canDecimales, timbrado, inicioVigencia, finVigencia, "COPIA " & copia)
+    End Function
+
 End Class
 End Namespace

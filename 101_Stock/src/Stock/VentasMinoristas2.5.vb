@@ -131,7 +131,7 @@ Partial Public Class VentasMinoristas2
     Private Sub IvaPredeterminado()
         Try
             Dim dsIva As New DataSet
-            Dim dtIva As New DataTable
+            Dim dtIva As New DataSet
             TextBox12.DataBindings.Clear()
             TxtMoneda22.DataBindings.Clear()
             TxtMoneda23.DataBindings.Clear()
@@ -139,7 +139,7 @@ Partial Public Class VentasMinoristas2
             TextBox12.DataBindings.Add(New Binding("Text", dsIva, "Table.CODIVA"))
             ' Val turns an empty code into 0 instead of throwing, so a missing default IVA reaches
             ' the check in Finally.
-            dtIva = sentIva.DsRecorrerDescripcion(CLng(Val(TextBox12.Text)), EmpCodigo)
+            dtIva = sentIva.DsRecorrerDescripcion2(CLng(Val(TextBox12.Text)), EmpCodigo)
 
             ' Same bind-then-clear pattern: the percentage and coefficient are copied once and the
             ' controls are left unbound.

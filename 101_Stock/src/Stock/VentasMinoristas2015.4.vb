@@ -187,13 +187,13 @@ Partial Public Class VentasMinoristas2015
     Private Sub IvaPredeterminado()
         Try
             Dim ds As New DataSet
-            Dim dt As New DataTable
+            Dim dt As New DataSet
             TextBox12.DataBindings.Clear()
             TxtMoneda22.DataBindings.Clear()
             TxtMoneda23.DataBindings.Clear()
             ds = funcion.Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", EmpCodigo, "PRIORIDAD")
             TextBox12.DataBindings.Add(New System.Windows.Forms.Binding("Text", ds, "Table.CODIVA"))
-            dt = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text), EmpCodigo)
+            dt = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New System.Windows.Forms.Binding("Text", dt, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New System.Windows.Forms.Binding("Text", dt, "Table.COHEFICIENTE"))
             TxtMoneda22.DataBindings.Clear()

@@ -116,7 +116,7 @@ Partial Public Class VentasNetas
                 unprod.Clear()
 
 
-                ds = Productos_Datos(cod, EmpCodigo, SucCodigo, tipocliente, TextBox6.Tag)
+                ds = sentVentas.Productos_Datos(cod, EmpCodigo, SucCodigo, tipocliente, TextBox6.Tag)
 
                 ' The bindings below point at this copy, so later changes to ds do not reach the
                 ' controls.
@@ -264,7 +264,7 @@ Partial Public Class VentasNetas
                 TxtMoneda30.Text = costopro
                 TxtMoneda30.TextoSQL(TxtMoneda30.Text)
 
-                dr = Producto_Sucursal(TextBox9.Tag, TextBox17.Tag)
+                dr = sentVentas.Producto_Sucursal(TextBox9.Tag, TextBox17.Tag)
                 Dim cant, canttotal As Decimal
                 cant = TxtMoneda3.Text
                 ' Stock is checked only for products with ACTUALIZARSTOCK = 1. With StockNegativo

@@ -358,7 +358,7 @@ Partial Public Class VentasNetas
         End If
     End Sub
     Sub CargarCliente(ByVal Van As Long)
-        Dim oform As New ClienteMostrador
+        Dim oform As New ClienteMostrador2
         Dim sentfuncion As New Funcion.Funcion
         Campo_clave_tablas = 0
 

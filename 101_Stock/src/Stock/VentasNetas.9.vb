@@ -361,7 +361,7 @@ Partial Public Class VentasNetas
 
             Me.TextBox12.DataBindings.Add(New _
                           System.Windows.Forms.Binding("Text", dsIva, "Table.CODIVA"))
-            dsPorc = sentIva.DsRecorrerDescripcion(Val(Me.TextBox12.Text), Principal.EmpCodigo)
+            dsPorc = sentIva.DsRecorrerDescripcion2(Val(Me.TextBox12.Text), Principal.EmpCodigo)
 
             Me.TxtMoneda22.DataBindings.Add(New _
                              System.Windows.Forms.Binding("Text", dsPorc, "Table.PORCENTAJEIVA"))
