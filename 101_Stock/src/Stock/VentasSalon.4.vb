@@ -68,7 +68,7 @@ Partial Public Class VentasSalon
     Private Sub IvaPredeterminado()
         Try
             Dim data As New DataSet
-            Dim dtIva As New DataTable
+            Dim dtIva As New DataSet
             ' Every binding is cleared before it is added again, because Nuevo calls this for each
             ' new sale and a second Binding on the same property throws ArgumentException.
             TextBox12.DataBindings.Clear()
@@ -79,7 +79,7 @@ Partial Public Class VentasSalon
 
             ' Reads the IVA code the binding has just put into TextBox12. Val turns an empty box
             ' into 0.
-            dtIva = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text))
+            dtIva = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", dtIva, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", dtIva, "Table.COHEFICIENTE"))
 
@@ -104,7 +104,7 @@ Partial Public Class VentasSalon
     Private Sub OrdenPrioridad()
         Try
             Dim dtOrdenPrioridad As New DataTable
-            dtOrdenPrioridad = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
+            dtOrdenPrioridad = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo).Tables(0)
 
             ' An empty table throws on Rows(0). The empty Catch swallows it and Tag keeps whatever
             ' it held before.
