@@ -76,6 +76,12 @@ Partial Public Class Informes
                                                finVigencia, copia, codRemision, sucursalTimbrado, puntoExpedicion, codSucursal, 1)
     End Function
 
+    ''' <summary>The wholesale sale's invoice (impFacturaMayorista): ImpFactura2 with the amount in words; the containers' total, the weight, the branch and the machine the screen hands in are not printed.</summary>
+    Public Function ImpFacturaVentaMayorista(ByVal codVenta As Long, ByVal canDecimales As Integer, ByVal letras As String, ByVal original As Boolean, ByVal totalEnvase As String,
+                                             ByVal pesoTotal As String, ByVal codSucursalPertenece As Object, ByVal ipMaquina As String) As DataSet
+        Return ImpFactura2(codVenta, canDecimales, letras, original, 1)
+    End Function
+
     ''' <summary>The internal accounting invoice of the sale (impFacturaElectronicaContabilidad), as ImpfacturaautoimpresorDE lays out the sale.</summary>
     Public Function ImpFacturaElectronicaContabilidad(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long,
                                                       ByVal desSucursal As String, ByVal codVenta As Long, ByVal canDecimales As Integer,

@@ -105,7 +105,7 @@ Partial Public Class VentasSalonMayoristas
     Private Sub IvaPredeterminado()
         Try
             Dim ds As New DataSet()
-            Dim dt As New DataTable()
+            Dim dt As New DataSet()
             TextBox12.DataBindings.Clear()
             TxtMoneda22.DataBindings.Clear()
             TxtMoneda23.DataBindings.Clear()
@@ -113,7 +113,7 @@ Partial Public Class VentasSalonMayoristas
             TextBox12.DataBindings.Add(New Binding("Text", ds, "Table.CODIVA"))
             ' TextBox12.Text is read straight after binding, so the default tax code must already
             ' be in it here.
-            dt = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text))
+            dt = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", dt, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", dt, "Table.COHEFICIENTE"))
             TxtMoneda22.DataBindings.Clear()
@@ -132,7 +132,7 @@ Partial Public Class VentasSalonMayoristas
     Private Sub OrdenPrioridad()
         Try
             Dim dt As DataTable = New DataTable
-            dt = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
+            dt = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo).Tables(0)
             TextBox14.Tag = dt.Rows(0).Item("CODPRIORIDAD")
         Catch
         Finally

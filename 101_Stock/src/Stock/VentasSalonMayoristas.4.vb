@@ -98,7 +98,7 @@ Partial Public Class VentasSalonMayoristas
          , "V.ESTADO <> 5 AND TIPOPRECIO = 2 AND V.CODEMPRESA =" _
          , "" _
          , "" _
-         , "CONVERT(VARCHAR(10), V.FECHAVENTA,103)", "Fecha", , , , , , , , , , 100)
+         , "CONVERT(VARCHAR(10), V.FECHAVENTA,103)", "Fecha", top:="100")
         ' Zero means the search was closed without choosing a sale.
         If Campo_clave_tablas <> 0 Then
             TextBox1.Text = Campo_clave_tablas
@@ -115,7 +115,7 @@ Partial Public Class VentasSalonMayoristas
     Public Sub VerificarDatos()
         If CargarDatos = True Then
             dtCodigo.Rows.Clear()
-            dtCodigo = sentVentas.DsRecorrerCodigo(EmpCodigo, 2)
+            dtCodigo = sentVentas.DsRecorrerCodigo(EmpCodigo, 2).Tables(0)
             AsignarDataBinds()
             CargarDatos = False
         End If

@@ -293,7 +293,7 @@ Partial Public Class VentasSalonMayoristas
         Dim peso As Decimal = TxtMoneda26.Text
         Dim cantidad As Decimal = TxtMoneda28.Text
         Dim total As Decimal
-        total = Math.Round((peso * cantidad), CANDECIMALESCANTIDAD)
+        total = Math.Round((peso * cantidad), CInt(CANDECIMALESCANTIDAD))
         TxtMoneda30.TextoSQL(total)
     End Sub
 

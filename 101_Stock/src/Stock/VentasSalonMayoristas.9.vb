@@ -335,7 +335,7 @@ Partial Public Class VentasSalonMayoristas
             End If
 
             If pp > 0 Then
-                strDescProd = strDescProd & " - PP = " & Math.Round(pp, CANDECIMALESCANTIDAD)
+                strDescProd = strDescProd & " - PP = " & Math.Round(pp, CInt(CANDECIMALESCANTIDAD))
             End If
         End If
 
