@@ -49,7 +49,7 @@ Public Class PresupuestoVenta
     ''' <param name="modalidad">Pago 0= Credito y 1=/_</param>
     ''' <param name="codigo_ip"> 'Chequea Actualiza el Numero de Comprobante de Cada Facturadot</param>
     ''' <param name="tipoventaneta"> si esta para verificar las vistas del producto segun la linea o si esta sin el control</param>
-    Public Function insertar(ByVal codMoneda As Int64, ByVal codUsuario As Int64, ByVal codEmpresa As Int64, ByVal codSucursal As Integer, ByVal codCliente As Int64, ByVal codComprobante As Integer, ByVal numPresupuesto As String, ByVal fechaPresupuesto As Date, ByVal cotizacion1 As String, ByVal cotizacion2 As String, ByVal total_exenta As String, ByVal total_gravada As String, ByVal total_iva As String, ByVal total_descuento As String, ByVal porcendescuento As String, ByVal codvendedor As Integer, ByVal estado As Integer, ByVal tipoVenta As String, ByVal tipoPrecio As Integer, ByVal detalles As DataTable, ByVal detcobranza As DataTable, ByVal modalidad As String, ByVal codigo_ip As String, ByVal tipoventaneta As Integer, ByVal paraRemision As String, ByVal Conanticipo As Byte, Optional ByVal predeterminado As String = "", Optional ByVal numcomprobante As String = "") As Int64
+    Public Function insertar(ByVal codMoneda As Int64, ByVal codUsuario As Int64, ByVal codEmpresa As Int64, ByVal codSucursal As Integer, ByVal codCliente As Int64, ByVal codComprobante As Integer, ByVal numPresupuesto As String, ByVal fechaPresupuesto As Date, ByVal cotizacion1 As String, ByVal cotizacion2 As String, ByVal total_exenta As String, ByVal total_gravada As String, ByVal total_iva As String, ByVal total_descuento As String, ByVal porcendescuento As String, ByVal codvendedor As Integer, ByVal estado As Integer, ByVal tipoVenta As String, ByVal tipoPrecio As Integer, ByVal detalles As DataTable, ByVal detcobranza As DataTable, ByVal modalidad As String, ByVal codigo_ip As String, Optional ByVal tipoventaneta As Integer = 0, Optional ByVal paraRemision As String = "", Optional ByVal Conanticipo As Byte = 0, Optional ByVal predeterminado As String = "", Optional ByVal numcomprobante As String = "") As Int64
         Dim codigo As Int64
         Dim cmd As New SqlCommand
         ser = New ABD
@@ -501,7 +501,7 @@ Public Class PresupuestoVenta
         End Try
     End Function
 
-    Public Function DsRecorrerCodigo(ByVal codigo_empresa As Int64, ByVal tipoPrecio As Integer, ByVal tipoventaneta As Integer) As DataSet
+    Public Function DsRecorrerCodigo(ByVal codigo_empresa As Int64, ByVal tipoPrecio As Integer, Optional ByVal tipoventaneta As Integer = 0) As DataSet
         cnn = New SqlConnection
         cnn = ser.Abrir
         da = New SqlDataAdapter

@@ -359,7 +359,7 @@ Partial Public Class PresupuestoUnif2023
     End Function
 
     Public Sub CargarCliente(ByVal Van As Long)
-        Dim cliente As ClienteMostrador = New ClienteMostrador()
+        Dim cliente As ClienteMostrador2 = New ClienteMostrador2()
         Dim funciones As Funcion.Funcion = New Funcion.Funcion()
         Campo_clave_tablas = 0
         Dim caracteres_invalidos As String

@@ -102,7 +102,7 @@ Partial Public Class PresupuestoUnif2023
         If keyascii = 0 Then e.Handled = True
     End Sub
 
-    Private Sub TextBox6_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox6_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox6.KeyPress
     End Sub
 
     Private Sub txtCotizacion1_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtMoneda1.KeyPress

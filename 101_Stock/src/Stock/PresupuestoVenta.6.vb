@@ -168,7 +168,7 @@ Partial Public Class PresupuestoVenta
         Dim moneda As Long
 
         'PRECIO
-        Dim ds As DataSet = sentPresupuestoVenta.Producto_Precio(codigo, Principal.EmpCodigo, Principal.SucCodigo)
+        Dim ds As DataSet = sentPresupuestoVenta.Producto_Precio(codigo, Principal.EmpCodigo)
         detPrecio = ds.Tables("Table")
 
         sumporc = 0

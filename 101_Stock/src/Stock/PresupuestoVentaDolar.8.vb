@@ -268,7 +268,7 @@ Partial Public Class PresupuestoVentaDolar
         Buscar.ShowDialog()
         If Buscar.DialogResult = System.Windows.Forms.DialogResult.OK Then
             Dim resultado As parametros = Buscar.ResultadoBusqueda
-            Campo_clave_tablas = resultado.CodBuscar()
+            Campo_clave_tablas = resultado.CodBuscar
         End If
         Buscar.Dispose()
     End Sub
@@ -295,7 +295,7 @@ Partial Public Class PresupuestoVentaDolar
         Buscar.ShowDialog()
         If Buscar.DialogResult = System.Windows.Forms.DialogResult.OK Then
             Dim resultado As parametros = Buscar.ResultadoBusqueda
-            Campo_clave_tablas = resultado.CodBuscar()
+            Campo_clave_tablas = resultado.CodBuscar
         End If
         Buscar.Dispose()
     End Sub

@@ -352,7 +352,7 @@ Partial Public Class PresupuestoVentaDolar
     ''' client in TextBox2.
     ''' </summary>
     Public Sub CargarCliente(ByVal Van As Long)
-        Dim frmCliente As New ClienteMostrador
+        Dim frmCliente As New ClienteMostrador2
         Dim objFuncion As New Funcion.Funcion
 
         '0 - NUEVO

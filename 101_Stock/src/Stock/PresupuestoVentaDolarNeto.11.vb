@@ -503,7 +503,7 @@ Partial Public Class PresupuestoVentaDolarNeto
     End Function
 
     Public Sub CargarCliente(ByVal Van As Long)
-        Dim f As New ClienteMostrador
+        Dim f As New ClienteMostrador2
         Dim buscar As New Funcion.Funcion
 
         MdBuscador.Campo_clave_tablas = 0

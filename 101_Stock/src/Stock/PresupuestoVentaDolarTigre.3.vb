@@ -10,7 +10,7 @@ Partial Public Class PresupuestoVentaDolarTigre
     Inherits System.Windows.Forms.Form
 
     Private ReadOnly sentFuncion As Funcion.Funcion
-    Private ReadOnly sentPresupuestoVenta As PresupuestoVenta
+    Private ReadOnly sentPresupuestoVenta As Global.SentPresupuestoVenta.PresupuestoVenta
     Private dsRecorrer As DataSet
     Dim ModificaPrecio As Integer
     Private numero As String

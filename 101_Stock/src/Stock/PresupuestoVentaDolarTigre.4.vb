@@ -29,7 +29,7 @@ Partial Public Class PresupuestoVentaDolarTigre
         dsMoverPresupuestoVentas.Clear()
         ' Replaces the dataset with the one for the quote code now in TextBox1, within the current
         ' company.
-        dsMoverPresupuestoVentas = DsRecorrerDescripcion(Val(TextBox1.Text.Trim), EmpCodigo)
+        dsMoverPresupuestoVentas = sentPresupuestoVenta.DsRecorrerDescripcion(Val(TextBox1.Text.Trim), EmpCodigo)
         'campos
         TextBox2.DataBindings.Add(New Binding("Text", dsMoverPresupuestoVentas, "Table.NUMCLIENTE"))
         ' Tag holds the internal key and Text the number the user sees. TextBox3, TextBox6,
@@ -116,7 +116,7 @@ Partial Public Class PresupuestoVentaDolarTigre
         'apis
         dsMoverPresupuestoVentas.Dispose()
         dsMoverPresupuestoVentas.Clear()
-        dsMoverPresupuestoVentas = DsRecorrerDescripcion(Val(TextBox1.Text.Trim), EmpCodigo)
+        dsMoverPresupuestoVentas = sentPresupuestoVenta.DsRecorrerDescripcion(Val(TextBox1.Text.Trim), EmpCodigo)
         'campos
         TextBox2.DataBindings.Add(New Binding("Text", dsMoverPresupuestoVentas, "Table.NUMCLIENTE"))
         TextBox2.DataBindings.Add(New Binding("Tag", dsMoverPresupuestoVentas, "Table.CODCLIENTE"))

@@ -236,7 +236,7 @@ Partial Public Class PresupuestoVentaDolarTigre
 
 
     Public Sub CargarCliente(ByVal Van As Long)
-        Dim pcliente As New ClienteMostrador
+        Dim pcliente As New ClienteMostrador2
         Dim sentFuncion As New Funcion.Funcion
         Campo_clave_tablas = 0
         ' Van = 0 takes the path that checks and hands over the typed text. Any other value opens

@@ -531,7 +531,7 @@ Partial Public Class PresupuestoVentaNeto
     End Function
     Public Sub CargarCliente(ByVal Van As Long)
 
-        Dim buscar As New ClienteMostrador
+        Dim buscar As New ClienteMostrador2
         Dim fun As New Funcion.Funcion
 
         MdBuscador.Campo_clave_tablas = CStr(0)

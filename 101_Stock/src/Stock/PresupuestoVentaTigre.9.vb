@@ -345,8 +345,8 @@ Partial Public Class PresupuestoVentaTigre
     End Function
 
     Sub CargarCliente(ByVal Van As Long)
-        Dim e As ClienteMostrador
-        e = New ClienteMostrador
+        Dim e As ClienteMostrador2
+        e = New ClienteMostrador2
         Dim sentfunc As New Funcion.Funcion
         ' Campo_clave_tablas is reset before the client dialog opens.
         Campo_clave_tablas = 0

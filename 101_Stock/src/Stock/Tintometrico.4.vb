@@ -5,7 +5,7 @@ Partial Public Class Tintometrico
     Inherits System.Windows.Forms.Form
 
     Public Sub CargarCliente()
-        Dim frmCliente As New ClienteMostrador
+        Dim frmCliente As New ClienteMostrador2
         Dim funcionCliente As New Funcion.Funcion
         MdBuscador.Campo_clave_tablas = 0
         frmCliente.TextBox2.Text = TextBox4.Text

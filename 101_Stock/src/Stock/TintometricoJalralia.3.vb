@@ -85,7 +85,7 @@ Partial Public Class TintometricoJalralia
 
     End Sub
     Public Sub CargarCliente()
-        Dim c As New ClienteMostrador
+        Dim c As New ClienteMostrador2
         Dim Var As New Funcion.Funcion
         Campo_clave_tablas = 0
         c.TextBox2.Text = TextBox4.Text

@@ -81,8 +81,8 @@ Partial Public Class Tintometriconofake
 
     Public Sub CargarCliente()
 
-        Dim _frmCliente As ClienteMostrador
-        _frmCliente = New ClienteMostrador
+        Dim _frmCliente As ClienteMostrador2
+        _frmCliente = New ClienteMostrador2
         Dim funcion As Funcion.Funcion
         funcion = New Funcion.Funcion
         Campo_clave_tablas = 0
