@@ -88,7 +88,7 @@ Partial Public Class PresupuestoVentaDolarNeto
         End If
     End Sub
 
-    Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged, TopLeftColor.ColorChanged
         ' Repaints with the new gradient before the colour names are stored. Color.Name gives the
         ' known-colour name, or a hex ARGB string for colours without one.
         Refresh()
@@ -399,7 +399,7 @@ Partial Public Class PresupuestoVentaDolarNeto
         Borrar2.Visible = True
         btnPresupuestoPerdido.Visible = False
     End Sub
-    Private Sub PresupuestoVenta_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PresupuestoVenta_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         AsignarEventos(Me)
         ' AsignarEventos does not recurse, so each group box is styled and hooked on its own.
         AsignarEventos(GroupBox1)

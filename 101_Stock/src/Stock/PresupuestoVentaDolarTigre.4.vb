@@ -195,7 +195,7 @@ Partial Public Class PresupuestoVentaDolarTigre
 
         ' A new DataSet on each load keeps lines from an earlier quote out of the grid.
         myDataSet = New DataSet()
-        dr = drDetalle(Val(TextBox1.Text))
+        dr = sentPresupuestoVenta.drDetalle(Val(TextBox1.Text))
         MakeTable()
         Try
             While dr.Read()
