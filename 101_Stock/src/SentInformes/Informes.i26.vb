@@ -932,5 +932,211 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Promociones y máquinas "
+
+    ''' <summary>
+    ''' Promociones: the promotions (P) of the branches (S), products (PP: NUMPRODUCTO is the
+    ''' product's code) and dates and state of condicion, with their list, discount and limit.
+    ''' </summary>
+    Public Function infRangoPromociones(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                        ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal moneda As Integer, ByVal condicion As String, ByVal tipo As Integer) As DataSet
+        Return LlenarInforme("Promociones", "SELECT RTRIM(P.NUMPROMOCION) AS NUMPROMOCION, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
+            "PP.NUMPRODUCTO, PP.DESPRODUCTO, ISNULL(RTRIM(LP.DESLISTA), '') AS DESLISTA, CONVERT(VARCHAR(10), P.FECHA_INICIO, 103) AS FECHAINICIO, " &
+            "CONVERT(VARCHAR(10), P.FECHA_FIN, 103) AS FECHAFIN, ISNULL(P.PORCEN_DESC, 0) AS PORCENTAJE, ISNULL(P.CANTIDAD, 0) AS CANTIDAD, ISNULL(P.TOTAL_LIM_DESC, 0) AS LIMITE, " &
+            "ISNULL(P.UTILIZADO_DESC, 0) AS UTILIZADO, ISNULL(P.SALDO_DESC, 0) AS SALDO, CASE ISNULL(P.ESTADO, 0) WHEN 0 THEN 'ACTIVO' ELSE 'INACTIVO' END AS ESTADO " &
+            "FROM PROMOCION P INNER JOIN (SELECT CODPRODUCTO, RTRIM(CODIGOBARRA) AS NUMPRODUCTO, RTRIM(DESPRODUCTO) AS DESPRODUCTO FROM PRODUCTOS) PP ON PP.CODPRODUCTO = P.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = P.CODSUCURSAL LEFT JOIN TIPOLISTA LP ON LP.CODLISTA = P.CODLISTA " &
+            "WHERE P.CODEMPRESA = @EMPRESA " & condicion & " ORDER BY NUMSUCURSAL, NUMPROMOCION",
+            "TIPO", tipo, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDEPRODUCTO", desProductoDesde, "HASTAPRODUCTO", desProductoHasta,
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+    ''' <summary>Máquinas, cantidades: what the machines of each customer served (MAQUINACONSUMO) in the sales of the dates, by customer and machine.</summary>
+    Public Function infRangoMaquinasCant(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                         ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                         ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                         ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                         ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return ConsumoMaquinas("MaquinasCant", "CL.NUMCLIENTE, CL.APELLIDO, CL.NOMBRE, M.NUMMAQUINA, M.DESMAQUINA", "RTRIM(CL.NUMCLIENTE) AS NUMCLIENTE, " &
+            "ISNULL(RTRIM(CL.APELLIDO), '') + ' ' + ISNULL(RTRIM(CL.NOMBRE), '') AS DESCLIENTE, RTRIM(M.NUMMAQUINA) AS NUMMAQUINA, RTRIM(M.DESMAQUINA) AS DESMAQUINA",
+            "NUMCLIENTE, NUMMAQUINA", condicion, fechaDesde, fechaHasta, tipo, desClienteDesde, desClienteHasta, desVendedorDesde, desVendedorHasta)
+    End Function
+
+    ''' <summary>Máquinas, totales: the same, one row a machine.</summary>
+    Public Function infRangoMaquinasCantTotal(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                              ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                              ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                              ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                              ByVal moneda As Integer, ByVal condicion As String, ByVal orden As String, ByVal decimales As Integer, ByVal tipo As Integer) As DataSet
+        Return ConsumoMaquinas("MaquinasCantTotal", "M.NUMMAQUINA, M.DESMAQUINA", "RTRIM(M.NUMMAQUINA) AS NUMMAQUINA, RTRIM(M.DESMAQUINA) AS DESMAQUINA", "NUMMAQUINA",
+                               condicion, fechaDesde, fechaHasta, tipo, desClienteDesde, desClienteHasta, desVendedorDesde, desVendedorHasta)
+    End Function
+
+    ''' <summary>
+    ''' The sums of each kind of cup that the machines (M) served in the sales (V) of the dates, by
+    ''' the columns of grupo (shown as columnas), for the customers (CL, city C, seller VE) of condicion.
+    ''' </summary>
+    Private Function ConsumoMaquinas(ByVal tabla As String, ByVal grupo As String, ByVal columnas As String, ByVal orden As String, ByVal condicion As String,
+                                     ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal tipo As Integer, ByVal desClienteDesde As String, ByVal desClienteHasta As String,
+                                     ByVal desVendedorDesde As String, ByVal desVendedorHasta As String) As DataSet
+        Return LlenarInforme(tabla, "SELECT " & columnas & ", SUM(ISNULL(MCO.CORTO, 0)) AS CORTO, SUM(ISNULL(MCO.LARGO, 0)) AS LARGO, SUM(ISNULL(MCO.CORTADO, 0)) AS CORTADO, " &
+            "SUM(ISNULL(MCO.CLECHE, 0)) AS CLECHE, SUM(ISNULL(MCO.CAPU, 0)) AS CAPU, SUM(ISNULL(MCO.CHOCO, 0)) AS CHOCO, SUM(ISNULL(MCO.SOLA, 0)) AS SOLA, " &
+            "SUM(ISNULL(MCO.COCIDO, 0)) AS COCIDO FROM MAQUINACONSUMO MCO INNER JOIN VENTAS V ON V.CODVENTA = MCO.CODVENTA " &
+            "INNER JOIN MAQUINA M ON M.CODMAQUINA = MCO.CODMAQUINA INNER JOIN CLIENTES CL ON CL.CODCLIENTE = MCO.CODCLIENTE " &
+            "LEFT JOIN CIUDAD C ON C.CODCIUDAD = CL.CODCIUDAD LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = CL.CODVENDEDOR " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 AND (@DESDE IS NULL OR V.FECHAVENTA >= @DESDE) " &
+            "AND (@HASTA IS NULL OR V.FECHAVENTA < DATEADD(DAY, 1, @HASTA)) " & condicion & " GROUP BY " & grupo & " ORDER BY " & orden,
+            "@DESDE", Fecha(fechaDesde), "@HASTA", Fecha(fechaHasta), "TIPO", tipo, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta,
+            "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+    ''' <summary>
+    ''' Máquinas por Cliente: the machines that each customer (CL, city CU, seller V) of condicion
+    ''' holds (MC), those with a sale in the dates of condicionFecha.
+    ''' </summary>
+    Public Function infRangoMaquinasClientes(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                             ByVal desCobradorDesde As String, ByVal desCobradorHasta As String, ByVal desTipoDesde As String, ByVal desTipoHasta As String,
+                                             ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desZonaDesde As String, ByVal desZonaHasta As String,
+                                             ByVal desRubroHasta As String, ByVal desRubroDesde As String, ByVal desListaDesde As String, ByVal desListaHasta As String,
+                                             ByVal moneda As Integer, ByVal condicion As String, ByVal condicionFecha As String, ByVal orden As String, ByVal decimales As Integer,
+                                             ByVal tipo As Integer) As DataSet
+        Return LlenarInforme("MaquinasClientes", "SELECT RTRIM(CL.NUMCLIENTE) AS NUMCLIENTE, ISNULL(RTRIM(CL.APELLIDO), '') + ' ' + ISNULL(RTRIM(CL.NOMBRE), '') AS DESCLIENTE, " &
+            "ISNULL(RTRIM(CU.DESCIUDAD), '') AS DESCIUDAD, ISNULL(RTRIM(V.DESVENDEDOR), '') AS DESVENDEDOR, RTRIM(MC.NUMMAQUINA) AS NUMMAQUINA, " &
+            "ISNULL(RTRIM(M.DESMAQUINA), '') AS DESMAQUINA, ISNULL(RTRIM(MC.OBSERVACION), '') AS OBSERVACION FROM MAQUINACLIENTE MC " &
+            "INNER JOIN CLIENTES CL ON CL.CODCLIENTE = MC.CODCLIENTE LEFT JOIN MAQUINA M ON M.CODMAQUINA = MC.CODMAQUINA " &
+            "LEFT JOIN CIUDAD CU ON CU.CODCIUDAD = CL.CODCIUDAD LEFT JOIN VENDEDOR V ON V.CODVENDEDOR = CL.CODVENDEDOR " &
+            "WHERE CL.CODEMPRESA = @EMPRESA " & condicion & condicionFecha & " ORDER BY NUMCLIENTE, NUMMAQUINA",
+            "TIPO", tipo, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta,
+            "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+#End Region
+
+#Region " Remisiones anuladas "
+
+    ''' <summary>
+    ''' Remisiones Anuladas: the customers' remissions (R, REMISIONCLIENTE) voided (ESTADO 1, as
+    ''' Devolucion's annulment leaves them) of the branches (S), sellers (VE), numbers, voucher types
+    ''' (TC) and dates of condiciones, with their total in the report's currency.
+    ''' </summary>
+    Public Function InfRemisionesAnuladas(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal sucursalDesde As String, ByVal sucursalHasta As String,
+                                          ByVal numeroDesde As String, ByVal numeroHasta As String, ByVal desMoneda As String, ByVal comprobanteDesde As String,
+                                          ByVal comprobanteHasta As String, ByVal cotizacion As String, ByVal moneda As Long, ByVal desSucursalDesde As String,
+                                          ByVal desSucursalHasta As String, ByVal desComprobanteDesde As String, ByVal desComprobanteHasta As String, ByVal decimales As Integer,
+                                          ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("RemisionesAnuladas", "SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(TC.DESCOMPROBANTE), '') AS DESCOMPROBANTE, " &
+            "RTRIM(R.NUMREMISIONCLIENTE) AS NUMERO, CONVERT(VARCHAR(10), R.FECHADEVOLUCION, 103) AS FECHA, " &
+            "LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, ISNULL(RTRIM(VE.DESVENDEDOR), '') AS DESVENDEDOR, " &
+            EnMoneda("ISNULL(R.TOTALDEVOLUCION, 0)", "R") & " AS TOTAL, ISNULL(RTRIM(R.OBSERVACION), '') AS OBSERVACION " &
+            "FROM REMISIONCLIENTE R INNER JOIN SUCURSAL S ON S.CODSUCURSAL = R.CODSUCURSAL LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = R.CODCOMPROBANTE " &
+            "LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = R.CODVENDEDOR LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = R.CODCLIENTE " &
+            "WHERE R.CODEMPRESA = @EMPRESA AND R.ESTADO = 1 " & condiciones & " ORDER BY NUMSUCURSAL, R.FECHADEVOLUCION, NUMERO",
+            ConMoneda(moneda, cotizacion, decimales, "MONEDA", desMoneda, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde,
+                      "HASTASUCURSAL", desSucursalHasta, "DESDENUMERO", numeroDesde, "HASTANUMERO", numeroHasta, "DESDECOMPROBANTE", desComprobanteDesde,
+                      "HASTACOMPROBANTE", desComprobanteHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta))
+    End Function
+
+    ''' <summary>
+    ''' Remisiones Anuladas (RangoRemisionAnulado): the delivery notes (VE, REMISION) voided (ESTADO
+    ''' 1) of the branches (SD), voucher types (T), numbers and dates of condiciones.
+    ''' </summary>
+    Public Function infRemisionAnulado(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal condiciones As String) As DataSet
+        Return LlenarInforme("RemisionAnulado", "SELECT SD.NUMSUCURSAL, RTRIM(SD.DESSUCURSAL) AS DESSUCURSAL, ISNULL(RTRIM(T.DESCOMPROBANTE), '') AS DESCOMPROBANTE, " &
+            "RTRIM(VE.NUMREMISION) AS NUMREMISION, CONVERT(VARCHAR(10), VE.FECHAENTREGA, 103) AS FECHAENTREGA, " &
+            "RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, '')) AS CLIENTE FROM REMISION VE INNER JOIN SUCURSAL SD ON SD.CODSUCURSAL = VE.CODSUCURSAL " &
+            "LEFT JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = VE.CODCOMPROBANTE LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = VE.CODCLIENTE " &
+            "WHERE VE.CODEMPRESA = @EMPRESA AND VE.ESTADO = 1 " & condiciones & " ORDER BY SD.NUMSUCURSAL, VE.NUMREMISION",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta)
+    End Function
+
+#End Region
+
+#Region " Estadístico de ventas consolidado con stock "
+
+    ''' <summary>
+    ''' Estadístico de Ventas Consolidado con Stock: for each product (P, family F, line L, rubro R)
+    ''' sold in the sales (V) of the branches (S) and dates of condiciones, the quantity and amount
+    ''' sold and its stock in all branches now.
+    ''' </summary>
+    Public Function infEstadisticoVentaConsolidadoStock(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                        ByVal condiciones As String) As DataSet
+        Return LlenarInforme("EstadisticoVentaConsolidadoStock", "SELECT RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, " &
+            "ISNULL(RTRIM(F.DESFAMILIA), '') AS DESFAMILIA, ISNULL(RTRIM(L.DESLINEA), '') AS DESLINEA, ISNULL(RTRIM(R.DESRUBRO), '') AS DESRUBRO, " &
+            "SUM(ISNULL(D.CANTIDADVENTA, 0)) AS CANTIDAD, SUM(ISNULL(D.CANTIDADVENTA, 0) * ISNULL(D.PRECIOVENTANETO, 0)) AS IMPORTE, " &
+            "ISNULL((SELECT SUM(PS.CANTIDAD) FROM PRODUCTOSUCURSAL PS WHERE PS.CODPRODUCTO = P.CODPRODUCTO), 0) AS EXISTENCIA " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA " &
+            "LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones &
+            " GROUP BY P.CODPRODUCTO, P.CODIGOBARRA, P.DESPRODUCTO, F.DESFAMILIA, L.DESLINEA, R.DESRUBRO ORDER BY DESFAMILIA, DESLINEA, DESRUBRO, CODIGOBARRA",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Entrega de mercaderías "
+
+    ''' <summary>
+    ''' Entrega de Mercaderías: each product (P, line L, rubro R) of the sales (V) of the branches
+    ''' (S), sellers (VN), customers (C, segment RP), voucher types (TC), numbers and dates of
+    ''' condiciones, with what was sold, what its deliveries (VENTASENTREGA) took and what is left.
+    ''' </summary>
+    Public Function infEntregaMercaderia(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                         ByVal condiciones As String, ByVal tipoVenta As String) As DataSet
+        Return LlenarInforme("EntregaMercaderia", "SELECT NUMSUCURSAL, DESSUCURSAL, NUMVENTA, FECHAVENTA, CLIENTE, CODIGOBARRA, DESPRODUCTO, VENDIDO, ENTREGADO, VENDIDO - ENTREGADO AS PENDIENTE FROM (" &
+            "SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(V.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, " &
+            "V.FECHAVENTA AS FECHAORDEN, LTRIM(RTRIM(ISNULL(C.APELLIDO, '')) + ' ' + RTRIM(ISNULL(C.NOMBRE, ''))) AS CLIENTE, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, " &
+            "RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, SUM(ISNULL(D.CANTIDADVENTA, 0)) AS VENDIDO, ISNULL((SELECT SUM(E.CANTIDAD) FROM VENTASENTREGA E " &
+            "WHERE E.CODVENTA = V.CODVENTA AND E.CODPRODUCTO = P.CODPRODUCTO), 0) AS ENTREGADO FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE LEFT JOIN CLIENTES C ON C.CODCLIENTE = V.CODCLIENTE " &
+            "LEFT JOIN RUBROCLIENTE RP ON RP.CODRUBROCLIENTE = C.CODRUBROCLIENTE LEFT JOIN VENDEDOR VN ON VN.CODVENDEDOR = V.CODVENDEDOR " &
+            "LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones &
+            " GROUP BY S.NUMSUCURSAL, S.DESSUCURSAL, V.CODVENTA, V.NUMVENTA, V.FECHAVENTA, C.APELLIDO, C.NOMBRE, P.CODPRODUCTO, P.CODIGOBARRA, P.DESPRODUCTO" &
+            ") X ORDER BY NUMSUCURSAL, FECHAORDEN, NUMVENTA, CODIGOBARRA",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "TIPOVENTA", tipoVenta)
+    End Function
+
+#End Region
+
+#Region " Comisiones por cobros "
+
+    ''' <summary>
+    ''' Comisión por Cobros, by form of payment: for each seller (VN) of condicionVendedor, what the
+    ''' receipts of the dates applied to its invoices by the receipt's form of payment, and its
+    ''' commission at the seller's percentage.
+    ''' </summary>
+    Public Function InfComisionResumenFormaPago(ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal decimales As Integer,
+                                                ByVal condicionVendedor As String) As DataSet
+        Return LlenarInforme("ComisionResumenFp", "SELECT NUMVENDEDOR, DESVENDEDOR, FORMAPAGO, PORCOMISION, SUM(IMPORTE) AS COBRADO, " &
+            "ROUND(SUM(IMPORTE) * PORCOMISION / 100, @DECIMALES) AS COMISION, @DESEMPRESA AS EMPRESA FROM (SELECT VN.NUMVENDEDOR, RTRIM(VN.DESVENDEDOR) AS DESVENDEDOR, " &
+            "ISNULL(VN.PORCOMISION, 0) AS PORCOMISION, ISNULL((SELECT RTRIM(TF.DESFORCOBRO) FROM TIPOFORMACOBRO TF WHERE TF.CODFORCOBRO = CB.CODFORCOBRO), '') AS FORMAPAGO, " &
+            "FA.IMPORTE " & Cobros() & condicionVendedor & ") X GROUP BY NUMVENDEDOR, DESVENDEDOR, FORMAPAGO, PORCOMISION ORDER BY NUMVENDEDOR, FORMAPAGO",
+            "@CODEMPRESA", codEmpresa, "@DESEMPRESA", desEmpresa, "@DECIMALES", decimales, "@DESDE", Fecha(fechaDesde), "@HASTA", Fecha(fechaHasta),
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+    ''' <summary>
+    ''' Comparativo de Comisión (Cobranzas por Vendedor y Venta): for each seller (VN) of
+    ''' condicionVendedor, what it sold in the dates and what the receipts of the dates applied to its
+    ''' invoices, and its commission on each at its percentage.
+    ''' </summary>
+    Public Function infComparativoComision(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                           ByVal condicionVendedor As String) As DataSet
+        Return LlenarInforme("ComparativoComision", "SELECT RTRIM(VN.NUMVENDEDOR) AS NUMVENDEDOR, RTRIM(VN.DESVENDEDOR) AS DESVENDEDOR, ISNULL(VN.PORCOMISION, 0) AS PORCOMISION, " &
+            "VENDIDO, COBRADO, ROUND(VENDIDO * ISNULL(VN.PORCOMISION, 0) / 100, 0) AS COMISIONVENTA, ROUND(COBRADO * ISNULL(VN.PORCOMISION, 0) / 100, 0) AS COMISIONCOBRO FROM (" &
+            "SELECT VN.CODVENDEDOR, ISNULL((SELECT SUM(V.TOTALVENTA) FROM VENTAS V WHERE V.CODVENDEDOR = VN.CODVENDEDOR AND ISNULL(V.ESTADO, 0) <> 5 " &
+            "AND V.FECHAVENTA >= @DESDE AND V.FECHAVENTA < DATEADD(DAY, 1, @HASTA)), 0) AS VENDIDO, ISNULL((SELECT SUM(FA.IMPORTE) FROM COBRANZAS CB " &
+            "INNER JOIN FACTURAAFECTADA FA ON FA.CODCOBRANZA = CB.CODCOBRANZA INNER JOIN VENTAS V ON V.CODVENTA = FA.CODVENTA WHERE V.CODVENDEDOR = VN.CODVENDEDOR " &
+            "AND CB.FECHACOBRO >= @DESDE AND CB.FECHACOBRO < DATEADD(DAY, 1, @HASTA)), 0) AS COBRADO FROM VENDEDOR VN WHERE VN.CODEMPRESA = @EMPRESA " & condicionVendedor &
+            ") X INNER JOIN VENDEDOR VN ON VN.CODVENDEDOR = X.CODVENDEDOR WHERE VENDIDO <> 0 OR COBRADO <> 0 ORDER BY NUMVENDEDOR",
+            "@DESDE", Fecha(fechaDesde), "@HASTA", Fecha(fechaHasta), "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta,
+            "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+#End Region
+
 End Class
 End Namespace

@@ -139,7 +139,7 @@ Partial Public Class VentasMinoristas2
             TextBox12.DataBindings.Add(New Binding("Text", dsIva, "Table.CODIVA"))
             ' Val turns an empty code into 0 instead of throwing, so a missing default IVA reaches
             ' the check in Finally.
-            dtIva = sentIva.DsRecorrerDescripcion(CLng(Val(TextBox12.Text)))
+            dtIva = sentIva.DsRecorrerDescripcion(CLng(Val(TextBox12.Text)), EmpCodigo)
 
             ' Same bind-then-clear pattern: the percentage and coefficient are copied once and the
             ' controls are left unbound.
@@ -162,7 +162,7 @@ Partial Public Class VentasMinoristas2
     Private Sub OrdenPrioridad()
         Try
             Dim dtPrioridad As New DataTable
-            dtPrioridad = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
+            dtPrioridad = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo).Tables(0)
             ' With no rows, Rows(0) throws and the error is swallowed. Tag keeps its prior value,
             ' and a Tag never set compares equal to 0 below.
             TextBox14.Tag = dtPrioridad.Rows(0).Item("CODPRIORIDAD")
