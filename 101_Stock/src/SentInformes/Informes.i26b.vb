@@ -285,5 +285,22 @@ Partial Public Class Informes
 
 #End Region
 
+    ''' <summary>
+    ''' A withdrawal of points (CANJEPUNTOS) printed: Cabecera holds company, branch, voucher, number, date,
+    ''' customer and observation (Campo1-7), the points taken, those the customer had and those left (Numero1-3);
+    ''' Detalle a row a product (barcode, description; quantity, points each, points).
+    ''' </summary>
+    Public Function ImpRetirarPuntos(ByVal codCanje As Long, ByVal canDecimales As Integer) As DataSet
+        Dim cabecera As String = "SELECT @EMPRESADES AS Campo1, RTRIM(S.DESSUCURSAL) AS Campo2, RTRIM(ISNULL(TC.DESCOMPROBANTE, '')) AS Campo3, RTRIM(A.NUMCANJEPUNTOS) AS Campo4, " &
+               "CONVERT(VARCHAR(10), A.FECHARETIRO, 103) AS Campo5, RTRIM(ISNULL(CL.NUMCLIENTE, '')) + ' ' + RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, '')) AS Campo6, " &
+               "RTRIM(ISNULL(A.OBSERVACION, '')) AS Campo7, ISNULL(A.PUNTOSCANJEADOS, 0) AS Numero1, ISNULL(A.TOTALPUNTOS, 0) AS Numero2, ISNULL(A.SALDOPUNTOS, 0) AS Numero3 " &
+               "FROM CANJEPUNTOS A LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = A.CODSUCURSAL LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = A.CODCOMPROBANTE " &
+               "LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = A.CODCLIENTE WHERE A.CODCANJEPUNTOS = @CODIGO AND A.CODEMPRESA = @EMPRESA"
+        Dim detalle As String = "SELECT RTRIM(P.CODIGOBARRA) AS Campo1, RTRIM(P.DESPRODUCTO) AS Campo2, D.CANTIDAD AS Numero1, ROUND(ISNULL(D.PUNTOUNITARIO, 0), @DECIMALES) AS Numero2, " &
+               "ROUND(ISNULL(D.TOTALPUNTO, 0), @DECIMALES) AS Numero3 FROM CANJEPUNTOSDET D INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+               "WHERE D.CODCANJEPUNTOS = @CODIGO ORDER BY D.LINEANUMERO"
+        Return Comprobante("", cabecera, detalle, empCodigo, Empresa(empCodigo), "", codCanje, canDecimales)
+    End Function
+
 End Class
 End Namespace

@@ -313,7 +313,7 @@ Partial Public Class RitarPuntos
                 End If
             End If
         Else
-            If sentPuntos.ModificarPuntos(TextBox1.Text, 1, UsuCodigo, EmpCodigo, Val(TextBox2.Tag), TextBox3.Tag, Textbox4.Text, Fecha1.FechaCadena, saldopuntos, TextBox7.Tag, totalpuntos, TxtMoneda12.TxtMonedaBase, detAjustes, TextBox5.Text) = False Then
+            If sentPuntos.ModificarPuntos(TextBox1.Text, 1, UsuCodigo, EmpCodigo, Val(TextBox2.Tag), TextBox3.Tag, Textbox4.Text, Fecha1.FechaCadena, saldopuntos, TextBox7.Tag, puntosacumulados, TxtMoneda12.TxtMonedaBase, detAjustes, TextBox5.Text) = False Then
                 Mensaje("El registro no se ha modificado, vuelva a intentarlo", WinPopup1)
                 Exit Sub
             Else
