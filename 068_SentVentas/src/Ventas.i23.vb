@@ -69,21 +69,6 @@ Partial Public Class Ventas
     End Function
 
 
-    ''' <summary>
-    ''' The motel's sale of a stay (FrmFacturacionHabitacion): InsertarVentaHotel with the stay and
-    ''' its room; the new sale's code, 0 when nothing was saved.
-    ''' </summary>
-    Public Function InsertarVentaMotel(ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Long, ByVal codCliente As Long,
-                                       ByVal codComprobante As Long, ByVal fechaVenta As Date, ByVal cotizacion1 As Decimal, ByVal cotizacion2 As Decimal, ByVal codVendedor As Long,
-                                       ByVal codigo_ip As String, ByVal tipoPrecio As Integer, ByVal codCondicion As Long, ByVal codLista As Long, ByVal establecimiento As String,
-                                       ByVal puntoExpedicion As String, ByVal nroTimbrado As String, ByVal numCaja As Long, ByVal codApertura As Long, ByVal codEstadia As Long,
-                                       ByVal codHabitacion As Long, ByVal detalles As DataTable, ByVal cobros As DataTable, ByVal esTicket As Boolean, ByVal codCobrador As Long,
-                                       ByVal inicioValidezTimbrado As String) As Long
-        Return InsertarVentaHotel(codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, fechaVenta, cotizacion1, cotizacion2, codVendedor, codigo_ip,
-                                  tipoPrecio, codCondicion, codLista, establecimiento, puntoExpedicion, nroTimbrado, numCaja, codApertura, codEstadia, codHabitacion, detalles,
-                                  cobros, esTicket, codCobrador, inicioValidezTimbrado)
-    End Function
-
     ''' <summary>A sale after a stay (FrmVentaPostEstadia), of the room given and no stay, as InsertarVentaMotel saves one.</summary>
     Public Function InsertarVentaPostEstadia(ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Long, ByVal codCliente As Long,
                                              ByVal codComprobante As Long, ByVal fechaVenta As Date, ByVal cotizacion1 As Decimal, ByVal cotizacion2 As Decimal, ByVal codVendedor As Long,
@@ -91,25 +76,25 @@ Partial Public Class Ventas
                                              ByVal puntoExpedicion As String, ByVal nroTimbrado As String, ByVal numCaja As Long, ByVal codApertura As Long, ByVal detalles As DataTable,
                                              ByVal cobros As DataTable, ByVal esTicket As Boolean, ByVal codCobrador As Long, ByVal inicioValidezTimbrado As String,
                                              ByVal codHabitacion As Long) As Long
-        Return InsertarVentaHotel(codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, fechaVenta, cotizacion1, cotizacion2, codVendedor, codigo_ip,
+        Return InsertarVentaMotel(codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, fechaVenta, cotizacion1, cotizacion2, codVendedor, codigo_ip,
                                   tipoPrecio, codCondicion, codLista, establecimiento, puntoExpedicion, nroTimbrado, numCaja, codApertura, 0, codHabitacion, detalles,
                                   cobros, esTicket, codCobrador, inicioValidezTimbrado)
     End Function
 
     ''' <summary>
-    ''' A cash sale of the motel in one transaction: its number (the voucher's next one of this
+    ''' The motel's sale of a stay (FrmFacturacionHabitacion), a cash sale in one transaction: its number (the voucher's next one of this
     ''' machine, DETPC, after the establishment and point of issue on an invoice), its header with
     ''' its totals (exempt, taxed, VAT of each line's rate), its lines (CodProducto, Cantidad, the
     ''' prices, costs and rates, Descripcion), each taken out of the stock of its branch
     ''' (CodSucursalStock) when the product keeps stock, and its collection in the register's
     ''' opening (Linea, CodFormaCobro, Importe, CodMoneda and rates of each payment); 0 when it fails.
     ''' </summary>
-    Private Function InsertarVentaHotel(ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Long, ByVal codCliente As Long,
-                                        ByVal codComprobante As Long, ByVal fechaVenta As Date, ByVal cotizacion1 As Decimal, ByVal cotizacion2 As Decimal, ByVal codVendedor As Long,
-                                        ByVal codigo_ip As String, ByVal tipoPrecio As Integer, ByVal codCondicion As Long, ByVal codLista As Long, ByVal establecimiento As String,
-                                        ByVal puntoExpedicion As String, ByVal nroTimbrado As String, ByVal numCaja As Long, ByVal codApertura As Long, ByVal codEstadia As Long,
-                                        ByVal codHabitacion As Long, ByVal detalles As DataTable, ByVal cobros As DataTable, ByVal esTicket As Boolean, ByVal codCobrador As Long,
-                                        ByVal inicioValidezTimbrado As String) As Long
+    Public Function InsertarVentaMotel(ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Long, ByVal codCliente As Long,
+                                       ByVal codComprobante As Long, ByVal fechaVenta As Date, ByVal cotizacion1 As Decimal, ByVal cotizacion2 As Decimal, ByVal codVendedor As Long,
+                                       ByVal codigo_ip As String, ByVal tipoPrecio As Integer, ByVal codCondicion As Long, ByVal codLista As Long, ByVal establecimiento As String,
+                                       ByVal puntoExpedicion As String, ByVal nroTimbrado As String, ByVal numCaja As Long, ByVal codApertura As Long, ByVal codEstadia As Long,
+                                       ByVal codHabitacion As Long, ByVal detalles As DataTable, ByVal cobros As DataTable, ByVal esTicket As Boolean, ByVal codCobrador As Long,
+                                       ByVal inicioValidezTimbrado As String) As Long
         Dim codVenta As Long = 0
         Dim exenta, gravada, iva As Decimal
         For Each linea As DataRow In detalles.Rows
