@@ -4,8 +4,8 @@ Imports Xunit
 ''' <summary>
 ''' The data parts that the screens M and O are the first to call: the automatic transfers of a
 ''' replenishment (Orden de Compra por Reposición), a restaurant table's account (the Mesa screens) and
-''' a product's stock in all the company's branches (the preparation orders) and the motel's sale
-''' after a stay (FrmVentaPostEstadia, FrmFacturacionHabitacion).
+''' a product's stock in all the company's branches (the preparation orders), the motel's sale
+''' after a stay (FrmVentaPostEstadia, FrmFacturacionHabitacion) and a room's overnight hours (MovimientoHabitacion2).
 ''' </summary>
 <CollectionDefinition("i23")>
 Public Class I23Collection
@@ -105,6 +105,18 @@ Public Class ReposicionMesaTests
                                                                      "WHERE V.CODVENTA = " & codigo & " AND D.IP = 'I23' AND D.CODCOMPROBANTE = 246")))
         Assert.Equal(8D, CDec(Ejecutar("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 23001 AND CODSUCURSAL = 232")))
         Assert.Equal(110D, CDec(Ejecutar("SELECT F.IMPORTE FROM CAJAFORMACOBRO F INNER JOIN CAJAFACTURASCOBRADAS C ON C.CODINGRESO = F.CODINGRESO WHERE C.CODVENTA = " & codigo)))
+    End Sub
+
+    <Fact>
+    Public Sub Dormida_SuHorarioPasaLaMedianoche()
+        Dim hoy As Date = Today
+        Ejecutar("DELETE FROM DORMIDAHORARIO WHERE CODSUCURSAL = 231 DELETE FROM DIAS WHERE CODDIA = 231 " &
+                 "INSERT INTO DIAS (CODDIA, NUMDIA, DESDIA, CODEMPRESA) VALUES (231, '" & Weekday(hoy, FirstDayOfWeek.Sunday) & "', 'HOY', 1) " &
+                 "INSERT INTO DORMIDAHORARIO (CODDORMIDAHORARIO, CODDIA, HORAINICIO, HORAFIN, ACTIVO, CODSUCURSAL, CODEMPRESA) VALUES (231, 231, '22:00', '06:00', 1, 231, 1)")
+        Dim habitacion As New SentHabitacion.Habitacion
+        Assert.Equal(hoy.AddDays(1).AddHours(6), habitacion.FinHorarioDormida(1, 231, hoy.AddHours(23.5)).Value)
+        Assert.Equal(hoy.AddHours(6), habitacion.FinHorarioDormida(1, 231, hoy.AddHours(1)).Value)
+        Assert.False(habitacion.FinHorarioDormida(1, 231, hoy.AddHours(12)).HasValue)
     End Sub
 
 End Class

@@ -10,7 +10,7 @@ Namespace SentHabitacion
 ''' it is active it keeps what was consumed (ESTADIADETALLE) and the payments entered for it
 ''' (ESTADIACOBRO), which the sale of the stay bills.
 ''' </summary>
-Public Class Habitacion
+Partial Public Class Habitacion
     Private Const NOMBRE As String = "Habitaciones"
     Private ReadOnly tabla As New SentTablas.Catalogo("HABITACION", "HABITACION", NOMBRE)
 
@@ -143,19 +143,7 @@ Public Class Habitacion
             "INNER JOIN DIAS D ON D.CODDIA = TD.CODDIA " &
             "WHERE TA.CODTIPOHABITACION = @TIPO AND TA.CODEMPRESA = @EMPRESA AND TA.CODSUCURSAL = @SUCURSAL ORDER BY TD.CODTARIFAHABITACION, TD.LINEA",
             "@TIPO", codTipoHabitacion, "@EMPRESA", codEmpresa, "@SUCURSAL", codSucursal)
-        Dim dia As Integer = Weekday(cuando, FirstDayOfWeek.Sunday)
-        Dim hora As TimeSpan = cuando.TimeOfDay
-        For Each fila As DataRow In dt.Rows
-            Dim desde, hasta As DateTime
-            If Val(fila("NUMDIA")) <> dia OrElse Not DateTime.TryParse(fila("HORADESDE").ToString(), desde) OrElse
-               Not DateTime.TryParse(fila("HORAHASTA").ToString(), hasta) Then Continue For
-            If desde.TimeOfDay <= hasta.TimeOfDay Then
-                If hora >= desde.TimeOfDay AndAlso hora <= hasta.TimeOfDay Then Return fila
-            ElseIf hora >= desde.TimeOfDay OrElse hora <= hasta.TimeOfDay Then
-                Return fila
-            End If
-        Next
-        Return Nothing
+        Return dt.Rows.Cast(Of DataRow).FirstOrDefault(Function(fila) EnHorario(fila("NUMDIA"), fila("HORADESDE"), fila("HORAHASTA"), cuando))
     End Function
 
     ''' <summary>

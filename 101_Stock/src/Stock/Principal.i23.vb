@@ -29,5 +29,12 @@ Partial Module Principal
         End Get
     End Property
 
+    ''' <summary>The company's grace minutes of a motel stay (CONFIGURACION.TIEMPOGRACIA), as a stay takes them when it starts; 0 when none.</summary>
+    Public ReadOnly Property TIEMPOGRACIA As Integer
+        Get
+            Return CInt(Val(SentTablas.Consulta.Valor("SELECT ISNULL(MAX(TIEMPOGRACIA), 0) FROM CONFIGURACION WHERE CODEMPRESA = @EMPRESA", "@EMPRESA", EmpCodigo) & ""))
+        End Get
+    End Property
+
 End Module
 End Namespace
