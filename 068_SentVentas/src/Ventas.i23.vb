@@ -150,6 +150,36 @@ Partial Public Class Ventas
         Return If(guardado, codVenta, 0)
     End Function
 
+    ''' <summary>
+    ''' Posts the rooms' sales not sent yet (VENTAS with a room, WEBHOOKESTADO 0) to the motel's
+    ''' webhook (url, with its token as bearer), each as JSON (codVenta, numVenta, fecha,
+    ''' codHabitacion, codEstadia, total); a sale whose post fails is tried again on the next pass,
+    ''' up to maxReintentos failures (0, no limit). Nothing when no url is set.
+    ''' </summary>
+    Public Sub ProcesarWebhooksPendientes(ByVal url As String, ByVal token As String, ByVal maxReintentos As Integer)
+        If String.IsNullOrWhiteSpace(url) Then Exit Sub
+        Dim pendientes As DataTable = New Funcion.Funcion().Tabla_Parametros("SELECT CODVENTA, RTRIM(ISNULL(NUMVENTA, '')) AS NUMVENTA, FECHAVENTA, CODHABITACION, " &
+            "ISNULL(CODESTADIA, 0) AS CODESTADIA, ISNULL(TOTALVENTA, 0) AS TOTALVENTA FROM VENTAS WHERE CODHABITACION IS NOT NULL AND ISNULL(WEBHOOKESTADO, 0) = 0 " &
+            "AND (@MAXIMO = 0 OR ISNULL(WEBHOOKREINTENTOS, 0) < @MAXIMO) ORDER BY CODVENTA", "@MAXIMO", maxReintentos)
+        For Each venta As DataRow In pendientes.Rows
+            Dim enviado As Boolean = False
+            Try
+                Using cliente As New Net.WebClient
+                    cliente.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+                    If token <> "" Then cliente.Headers(Net.HttpRequestHeader.Authorization) = "Bearer " & token
+                    cliente.UploadString(url, "POST", String.Format(Globalization.CultureInfo.InvariantCulture,
+                        "{{""codVenta"":{0},""numVenta"":""{1}"",""fecha"":""{2:yyyy-MM-ddTHH:mm:ss}"",""codHabitacion"":{3},""codEstadia"":{4},""total"":{5}}}",
+                        venta("CODVENTA"), venta("NUMVENTA").ToString().Replace("\", "\\").Replace("""", "\"""), venta("FECHAVENTA"), venta("CODHABITACION"),
+                        venta("CODESTADIA"), venta("TOTALVENTA")))
+                End Using
+                enviado = True
+            Catch ex As Exception
+            End Try
+            Escribir("UPDATE VENTAS SET WEBHOOKESTADO = @ESTADO, WEBHOOKREINTENTOS = ISNULL(WEBHOOKREINTENTOS, 0) + @FALLO WHERE CODVENTA = @VENTA",
+                     "@ESTADO", If(enviado, 1, 0), "@FALLO", If(enviado, 0, 1), "@VENTA", venta("CODVENTA"))
+        Next
+    End Sub
+
     ''' <summary>Runs the statement on the transaction's command with the pairs of name and value; its first value.</summary>
     Private Shared Function Valor(ByVal comando As SqlCommand, ByVal texto As String, ByVal ParamArray valores() As Object) As Object
         comando.CommandText = texto

@@ -5,7 +5,8 @@ Imports Xunit
 ''' The data parts that the screens M and O are the first to call: the automatic transfers of a
 ''' replenishment (Orden de Compra por Reposición), a restaurant table's account (the Mesa screens) and
 ''' a product's stock in all the company's branches (the preparation orders), the motel's sale
-''' after a stay (FrmVentaPostEstadia, FrmFacturacionHabitacion) and a room's overnight hours (MovimientoHabitacion2).
+''' after a stay (FrmVentaPostEstadia, FrmFacturacionHabitacion) a room's overnight hours (MovimientoHabitacion2)
+''' and the rooms' sales posted to the motel's webhook (FrmHabitaciones).
 ''' </summary>
 <CollectionDefinition("i23")>
 Public Class I23Collection
@@ -117,6 +118,31 @@ Public Class ReposicionMesaTests
         Assert.Equal(hoy.AddDays(1).AddHours(6), habitacion.FinHorarioDormida(1, 231, hoy.AddHours(23.5)).Value)
         Assert.Equal(hoy.AddHours(6), habitacion.FinHorarioDormida(1, 231, hoy.AddHours(1)).Value)
         Assert.False(habitacion.FinHorarioDormida(1, 231, hoy.AddHours(12)).HasValue)
+    End Sub
+
+    <Fact>
+    Public Sub Webhook_PublicaCadaVentaDeHabitacionUnaVez()
+        Ejecutar("UPDATE VENTAS SET WEBHOOKESTADO = 1 WHERE CODHABITACION IS NOT NULL " &
+                 "INSERT INTO VENTAS (CODVENTA, CODEMPRESA, NUMVENTA, FECHAVENTA, CODHABITACION, TOTALVENTA) VALUES (23901, 1, '23901', GETDATE(), 7, 110)")
+        Dim puerto As Integer = New Random().Next(30000, 40000)
+        Dim recibidos As New List(Of String)
+        Using servidor As New Net.HttpListener
+            servidor.Prefixes.Add("http://localhost:" & puerto & "/")
+            servidor.Start()
+            Dim escucha = Threading.Tasks.Task.Run(Sub()
+                                                      Dim contexto = servidor.GetContext()
+                                                      recibidos.Add(contexto.Request.Headers("Authorization") & " " & New IO.StreamReader(contexto.Request.InputStream).ReadToEnd())
+                                                      contexto.Response.Close()
+                                                  End Sub)
+            Dim ventas As New SentVentas.Ventas
+            ventas.ProcesarWebhooksPendientes("http://localhost:" & puerto & "/", "T23", 3)
+            escucha.Wait(5000)
+            ventas.ProcesarWebhooksPendientes("http://localhost:" & puerto & "/", "T23", 3)
+        End Using
+        Assert.Single(recibidos)
+        Assert.StartsWith("Bearer T23 {""codVenta"":23901,""numVenta"":""23901""", recibidos(0))
+        ' Sent once: the second pass finds it sent and posts nothing (a post would have failed and counted a retry).
+        Assert.Equal("1|0", CStr(Ejecutar("SELECT CAST(WEBHOOKESTADO AS VARCHAR(9)) + '|' + CAST(ISNULL(WEBHOOKREINTENTOS, 0) AS VARCHAR(9)) FROM VENTAS WHERE CODVENTA = 23901")))
     End Sub
 
 End Class
