@@ -149,4 +149,34 @@ Public Class DatosPantallasCTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The credit note that an exchange of goods applies to its purchase (PagoAutomaticoProveedor, as
+    ''' Canjes fills it): the payment takes the purchase's open instalment and leaves its balance less
+    ''' the note's amount.
+    ''' </summary>
+    <Fact>
+    Public Sub LaNotaDeCreditoDelCanjeSeAplicaALaCuotaDeSuCompra()
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Valor("INSERT INTO COMPRAS (CODCOMPRA, CODEMPRESA, CODSUCURSAL, CODPROVEEDOR, CODCOMPROBANTE, CODMONEDA, NUMCOMPRA, FECHACOMPRA, COTIZACION1, COTIZACION2) " &
+                  "VALUES (2301, 1, 1, 2301, 1, 1, 'C-2301', GETDATE(), 1, 1) " &
+                  "INSERT INTO FACTURAPAGAR (CODCOMPRA, NUMEROCUOTA, CODEMPRESA, FECHAVCTO, IMPORTECUOTA, SALDOCUOTA) VALUES (2301, 1, 1, GETDATE(), 1000, 1000)")
+            Using pago As New Stock.PagoAutomaticoProveedor
+                pago.Nuevo()
+                pago.TextBox2.Tag = 1 : pago.TextBox3.Tag = 2301 : pago.TextBox4.Tag = 250 : pago.TextBox5.Text = "NC-2301" : pago.TextBox6.Tag = 1
+                pago.TxtMoneda25.TextoSQL(1D) : pago.TxtMoneda26.TextoSQL(1D) : pago.TxtMoneda1.TextoSQL(400D)
+                pago.TextBox51.Tag = 7 : pago.TextBox51.Text = "NC" : pago.TextBox50.Tag = 1
+                pago.TxtMoneda5.TextoSQL(1D) : pago.TxtMoneda6.TextoSQL(1D) : pago.TxtMoneda4.TextoSQL(400D)
+                pago.TextBox12.Text = "1"
+                pago.AceptaFP()
+                pago.TextBox1.Tag = 2301
+                pago.cargaFacturasAplicadas()
+                Sesion.Mensajes.Clear()
+                Sesion.Cerrar(Sub() pago.Grabar())
+                Assert.True(Val(pago.TextBox1.Text) > 0, String.Join(vbLf, Sesion.Mensajes))
+            End Using
+            Assert.Equal(600D, CDec(Valor("SELECT SALDOCUOTA FROM FACTURAPAGAR WHERE CODCOMPRA = 2301 AND NUMEROCUOTA = 1")))
+        End Using
+    End Sub
+
 End Class

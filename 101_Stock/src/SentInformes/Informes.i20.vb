@@ -478,6 +478,29 @@ Partial Public Class Informes
             "WHERE C.CODCOMPRA = @CODIGO ORDER BY D.LINEANUMERO", "@CODIGO", codCompra, "@DECIMALES", decimales, "@COTIZACION", Val(Replace(Replace(cotizacion1, ".", ""), ",", ".")))
     End Function
 
+    ''' <summary>
+    ''' The exchange of goods with a supplier (Reportes.impCanje): Cabecera holds company, branch, number,
+    ''' date, supplier, currency and notes (Campo1-7); Detalle a row a product returned: barcode and
+    ''' description (Campo1-2), quantity, last cost and amount (Numero1-3).
+    ''' </summary>
+    Public Function ImpCanje(ByVal codCanje As Long, ByVal decimales As Integer) As DataSet
+        Return Comprobante("", CabeceraCanje, "SELECT RTRIM(P.CODIGOBARRA) AS Campo1, RTRIM(P.DESPRODUCTO) AS Campo2, D.CANTIDADCANJE AS Numero1, " &
+            "ROUND(D.COSTOULTIMO, @DECIMALES) AS Numero2, ROUND(D.COSTOULTIMO * D.CANTIDADCANJE, @DECIMALES) AS Numero3 FROM CANJEDETALLE D " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE D.CODCANJE = @CODIGO ORDER BY D.LINEANUMERO", empCodigo, empDescripcion, "", codCanje, decimales)
+    End Function
+
+    ''' <summary>The exchange settled with credit notes (Reportes.impCanjeNC): its header, and a row a note: voucher, number and the purchase it applies to (Campo1-3), its amount (Numero1).</summary>
+    Public Function ImpCanjeNC(ByVal codCanje As Long, ByVal decimales As Integer) As DataSet
+        Return Comprobante("", CabeceraCanje, "SELECT RTRIM(T.DESCOMPROBANTE) AS Campo1, RTRIM(N.NUMNOTACREDITO) AS Campo2, ISNULL(RTRIM(C.NUMCOMPRA), '') AS Campo3, " &
+            "ROUND(N.IMPORTE, @DECIMALES) AS Numero1 FROM CANJENOTACREDITO N LEFT JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = N.CODCOMPROBANTE " &
+            "LEFT JOIN COMPRAS C ON C.CODCOMPRA = N.CODCOMPRA WHERE N.CODCANJE = @CODIGO", empCodigo, empDescripcion, "", codCanje, decimales)
+    End Function
+
+    Private Const CabeceraCanje As String = "SELECT @EMPRESADES AS Campo1, RTRIM(ISNULL(S.DESSUCURSAL, '')) AS Campo2, RTRIM(C.NUMCANJE) AS Campo3, " &
+        "CONVERT(VARCHAR(10), C.FECHACANJE, 103) AS Campo4, RTRIM(RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, ''))) AS Campo5, " &
+        "RTRIM(ISNULL(M.DESMONEDA, '')) AS Campo6, ISNULL(C.OBSERVACION, '') AS Campo7 FROM CANJE C LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
+        "LEFT JOIN PROVEEDOR P ON P.CODPROVEEDOR = C.CODPROVEEDOR LEFT JOIN MONEDA M ON M.CODMONEDA = C.CODMONEDA WHERE C.CODCANJE = @CODIGO"
+
     Private Shared Sub Imprimir(ByVal reporte As CrystalDecisions.CrystalReports.Engine.ReportDocument, ByVal datos As DataSet, ByVal impresora As String)
         reporte.SetDataSource(datos)
         reporte.PrintOptions.PrinterName = impresora

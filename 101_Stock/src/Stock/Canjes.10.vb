@@ -70,8 +70,8 @@ Partial Public Class Canjes
             .TextBox4.Text = "NC"
             .TextBox5.Text = numcompra
             .TextBox9.Text = Fecha1.FechaCadena
-            .TextBox6.Tag = TextBox6.Tag
-            .TextBox6.Text = TextBox6.Text
+            .TextBox6.Tag = TextBox5.Tag
+            .TextBox6.Text = TextBox5.Text
             .TxtMoneda25.TextoSQL(CDec(TxtMoneda1.Text))
             .TxtMoneda26.TextoSQL(CDec(TxtMoneda2.Text))
             .TxtMoneda1.TextoSQL(importe)
@@ -82,8 +82,8 @@ Partial Public Class Canjes
                 Return False
             End If
             .TextBox51.Text = "NC"
-            .TextBox50.Tag = TextBox6.Tag
-            .TextBox50.Text = TextBox6.Text
+            .TextBox50.Tag = TextBox5.Tag
+            .TextBox50.Text = TextBox5.Text
 
             .TxtMoneda5.TextoSQL(CDec(TxtMoneda1.Text))
             .TxtMoneda6.TextoSQL(CDec(TxtMoneda2.Text))
@@ -110,8 +110,8 @@ Partial Public Class Canjes
         With pagos
             .Texto()
             .Nuevo()
-            .TextBox2.Tag = TextBox2.Tag
-            .TextBox2.Text = TextBox2.Text
+            .TextBox2.Tag = TextBox1.Tag
+            .TextBox2.Text = TextBox1.Text
             .TextBox3.Tag = TextBox11.Tag
             .TextBox3.Text = TextBox11.Text
             .TextBox4.Tag = 250

@@ -142,7 +142,7 @@ Public Class CobroCliente
         Return control
     End Function
 
-    Public Sub Texto()
+    Public Overridable Sub Texto()
         Me.Text = "Cobro de Clientes"
         cmdGrabar.Text = "&Grabar"
         cmdCancelar.Text = "&Cancelar"
@@ -226,7 +226,7 @@ Public Class CobroCliente
     ''' The first missing field stops the save with a message. The payment lines must add up to the
     ''' receipt, and a receipt applied to invoices (TIPCOBRO 1) must be applied whole.
     ''' </summary>
-    Public Sub Grabar()
+    Public Overridable Sub Grabar()
         If CheckedListBox1.SelectedIndex >= 0 Then TextBox12.Text = If(CheckedListBox1.SelectedIndex = 0, "1", "0")
         Dim total As Decimal = CDec(Val(TxtMoneda1.TxtMonedaBase))
         Dim formas As Decimal = 0, facturas As Decimal = 0
