@@ -165,4 +165,29 @@ Partial Public Class Ventas
                         CLng(v("CODMONEDA")), CLng(v("CODCLIENTE")), CStr(v("TOTAL")), CStr(v("COTIZACION1")), CStr(v("COTIZACION2")), CLng(v("ESTADO")), CStr(v("FECHA")))
     End Function
 
+    ''' <summary>
+    ''' The sale as the unified and Tigre sales screens (VentaUnif2022, VentasTigre) hand it in: the
+    ''' timbrado and the payment condition first, the architect's work and commission, the voucher's
+    ''' series and start of validity. Saved through the electronic form of the full insertar (with its
+    ''' series and validity); the delivery note's lines, the transaction, version, presence and
+    ''' advance payment the screens also hand in have no place in the sale and are not stored.
+    ''' </summary>
+    Public Function insertar(ByVal timbrado As String, ByVal codcondicion As Object, ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long,
+                             ByVal codSucursal As Integer, ByVal codCliente As Long, ByVal codComprobante As Integer, ByVal numVenta As String, ByVal fechaVenta As Date,
+                             ByVal cotizacion1 As String, ByVal cotizacion2 As String, ByVal total_exenta As String, ByVal total_gravada As String, ByVal total_iva As String,
+                             ByVal total_descuento As String, ByVal porcendescuento As String, ByVal codvendedor As Integer, ByVal estado As Integer, ByVal tipoVenta As String,
+                             ByVal detalles As DataTable, ByVal detcobranza As DataTable, ByVal modalidad As String, ByVal codigo_ip As String, ByVal tipoprecio As Integer,
+                             ByVal direnvio As String, ByVal codigo_ip2 As String, ByVal codCompro As Integer, ByVal codObra As Object, ByVal comisionprofesional As String,
+                             ByVal codClienteprofesional As Object, ByVal condicionPago As String, ByVal tipoventaneta As Object, ByVal sucursalTimbrado As String,
+                             ByVal puntoExpedicion As String, ByVal impDescuento As Object, ByVal presupuestoRemision As Object, ByVal dtRemision As DataTable, ByVal serie As Object,
+                             ByVal inicioVigencia As Object, ByVal codTransaccion As Object, ByVal nroVersion As Object, ByVal codIndicadorPresencia As Object,
+                             ByVal codpresupuesto As Object, ByVal codCondicionPago As Object, ByVal dtPresupuestos As DataTable, ByVal porcenAnticipo As Object,
+                             ByVal totalAnticipo As Object, ByVal ventaConAnticipo As Object) As Long
+        Return insertar(codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, numVenta, fechaVenta, cotizacion1, cotizacion2, total_exenta,
+                        total_gravada, total_iva, total_descuento, porcendescuento, codvendedor, estado, tipoVenta, LineasVenta(detalles), detcobranza, modalidad, codigo_ip,
+                        tipoprecio, direnvio, codigo_ip2, codCompro, If(Val(comisionprofesional) = 0, "0", comisionprofesional), CStr(Val(codClienteprofesional & "")), 0,
+                        CLng(Val(codcondicion & "")), 0, 0, sucursalTimbrado, "0", sucursalTimbrado, puntoExpedicion, 0, "0", New DataTable, New DataTable, New DataTable,
+                        New DataTable, "0", "1", timbrado, "0", "0", "0", "0", serie & "", inicioVigencia & "", "", "0", CLng(Val(codpresupuesto & "")))
+    End Function
+
 End Class

@@ -42,12 +42,18 @@ Partial Public Class Informes
     End Sub
 
     ''' <summary>
-    ''' The net sale's invoice: ImpFactura2 (the sale's invoice with the amount in words); the
-    ''' layout's file and the copy flag the screen hands in are not used.
+    ''' The sale's invoice of the net and Tigre sales screens: ImpFactura2 (the sale's invoice with the
+    ''' amount in words); the layout's file and the copy flag the screen hands in are not used.
     ''' </summary>
+    Public Function ImpfacturaNUEVO(ByVal rutaEsquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal desSucursal As String,
+                                    ByVal codVenta As Long, ByVal canDecimales As Integer, ByVal letras As String, ByVal original As Object) As DataSet
+        Return ImpFactura2(codVenta, canDecimales, letras, True, 1)
+    End Function
+
+    ''' <summary>The net sale's invoice, as ImpfacturaNUEVO.</summary>
     Public Function ImpfacturaPelrevikNETO(ByVal rutaEsquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long, ByVal desSucursal As String,
                                            ByVal codVenta As Long, ByVal canDecimales As Integer, ByVal letras As String, ByVal original As Object) As DataSet
-        Return ImpFactura2(codVenta, canDecimales, letras, True, 1)
+        Return ImpfacturaNUEVO(rutaEsquema, codEmpresa, desEmpresa, codSucursal, desSucursal, codVenta, canDecimales, letras, original)
     End Function
 
     ''' <summary>

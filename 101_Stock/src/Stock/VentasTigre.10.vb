@@ -323,7 +323,7 @@ Partial Public Class VentasTigre
 
             TextBox12.DataBindings.Add(New Binding("Text", ds, "Table.CODIVA"))
 
-            ds2 = sentIva.DsRecorrerDescripcion(CLng(Val(TextBox12.Text)), EmpCodigo)
+            ds2 = sentIva.DsRecorrerDescripcion2(CLng(Val(TextBox12.Text)), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", ds2, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", ds2, "Table.COHEFICIENTE"))
             TxtMoneda22.DataBindings.Clear()

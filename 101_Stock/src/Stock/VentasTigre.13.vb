@@ -110,7 +110,7 @@ Partial Public Class VentasTigre
                     TextBox7.Text = TextBox7.Text.ToUpper()
                     Label29.Text = ""
                     ' The Tag holds the vendor key, and 0 means the typed number was not found.
-                    TextBox7.Tag = Validar_Tabla("CODVENDEDOR", "VENDEDOR", "NUMVENDEDOR", TextBox7.Text, EmpCodigo, True)
+                    TextBox7.Tag = sentFuncion.Validar_Tabla("CODVENDEDOR", "VENDEDOR", "NUMVENDEDOR", TextBox7.Text, EmpCodigo, True)
                     If TextBox7.Tag = 0 Then
                         Mensaje("Codigo no existe...Verifique!!!")
                         TextBox7.Focus()
@@ -118,14 +118,14 @@ Partial Public Class VentasTigre
                         Dim estadovendedor As Integer = 0
                         ' A null status counts as 0. Only status 1 is rejected, and it resets the
                         ' form.
-                        estadovendedor = Validar_Tabla("ISNULL(ESTADOVENDEDOR,0)", "VENDEDOR", "CODVENDEDOR", TextBox7.Tag, EmpCodigo, True)
+                        estadovendedor = sentFuncion.Validar_Tabla("ISNULL(ESTADOVENDEDOR,0)", "VENDEDOR", "CODVENDEDOR", TextBox7.Tag, EmpCodigo, True)
                         If estadovendedor = 1 Then
                             Mensaje("El vendedor asignado a este cliente esta inactivo debe solicitar el cambio de estado")
                             MsgBox("El vendedor asignado a este cliente esta inactivo debe solicitar el cambio de estado")
                             Call Nuevo()
                             Exit Sub
                         Else
-                            Label29.Text = Descripcion_Tabla("DESVENDEDOR", "VENDEDOR", "NUMVENDEDOR", TextBox7.Text, EmpCodigo, True)
+                            Label29.Text = sentFuncion.Descripcion_Tabla("DESVENDEDOR", "VENDEDOR", "NUMVENDEDOR", TextBox7.Text, EmpCodigo, True)
                         End If
                     End If
                 End If
@@ -488,8 +488,8 @@ Partial Public Class VentasTigre
                     cant = detVentas.Rows.Count - 1
                     For i = 0 To cant
                         codprod = detVentas.Rows(i)("codproducto")
-                        codestadel = Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codprod, EmpCodigo, True)
-                        codestado = Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", codestadel, EmpCodigo, True)
+                        codestadel = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codprod, EmpCodigo, True)
+                        codestado = sentFuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", codestadel, EmpCodigo, True)
                         ' Any line whose product state is "OFE" forbids a nonzero discount. The
                         ' loop stops at that line, and lines before it keep the discount already
                         ' written to them.
@@ -550,7 +550,7 @@ Partial Public Class VentasTigre
         TextBox9.DataBindings.Clear()
         ds.Dispose()
         ds.Clear()
-        ds = DsRecorrerTabla("CODIGOBARRA", "PRODUCTOS", "CODPRODUCTO", Campo_clave_tablas, EmpCodigo)
+        ds = sentFuncion.DsRecorrerTabla("CODIGOBARRA", "PRODUCTOS", "CODPRODUCTO", Campo_clave_tablas, EmpCodigo)
         TextBox9.DataBindings.Add(New System.Windows.Forms.Binding("Text", ds, "Table.NUMCODIGO"))
     End Sub
     Sub buscar_producto()

@@ -492,7 +492,7 @@ Partial Public Class VentasTigre
     End Sub
 
     Sub CargarCliente(ByVal Van As Long)
-        Dim TCliente As New ClienteMostrador
+        Dim TCliente As New ClienteMostrador2
         Dim objFuncion As New Funcion.Funcion
         campo_clave_tablas = 0
         ' Van 0 opens the customer form for a new customer from the typed document. Any character
