@@ -1051,5 +1051,203 @@ Partial Public Class Informes
 
 #End Region
 
+#Region " Estadístico de ventas consolidado con stock "
+
+    ''' <summary>
+    ''' Estadístico de Ventas Consolidado con Stock: for each product (P, family F, line L, rubro R)
+    ''' sold in the sales (V) of the branches (S) and dates of condiciones, the quantity and amount
+    ''' sold and its stock in all branches now.
+    ''' </summary>
+    Public Function infEstadisticoVentaConsolidadoStock(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                        ByVal condiciones As String) As DataSet
+        Return LlenarInforme("EstadisticoVentaConsolidadoStock", "SELECT RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, " &
+            "ISNULL(RTRIM(F.DESFAMILIA), '') AS DESFAMILIA, ISNULL(RTRIM(L.DESLINEA), '') AS DESLINEA, ISNULL(RTRIM(R.DESRUBRO), '') AS DESRUBRO, " &
+            "SUM(ISNULL(D.CANTIDADVENTA, 0)) AS CANTIDAD, SUM(ISNULL(D.CANTIDADVENTA, 0) * ISNULL(D.PRECIOVENTANETO, 0)) AS IMPORTE, " &
+            "ISNULL((SELECT SUM(PS.CANTIDAD) FROM PRODUCTOSUCURSAL PS WHERE PS.CODPRODUCTO = P.CODPRODUCTO), 0) AS EXISTENCIA " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA " &
+            "LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones &
+            " GROUP BY P.CODPRODUCTO, P.CODIGOBARRA, P.DESPRODUCTO, F.DESFAMILIA, L.DESLINEA, R.DESRUBRO ORDER BY DESFAMILIA, DESLINEA, DESRUBRO, CODIGOBARRA",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Entrega de mercaderías "
+
+    ''' <summary>
+    ''' Entrega de Mercaderías: each product (P, line L, rubro R) of the sales (V) of the branches
+    ''' (S), sellers (VN), customers (C, segment RP), voucher types (TC), numbers and dates of
+    ''' condiciones, with what was sold, what its deliveries (VENTASENTREGA) took and what is left.
+    ''' </summary>
+    Public Function infEntregaMercaderia(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                         ByVal condiciones As String, ByVal tipoVenta As String) As DataSet
+        Return LlenarInforme("EntregaMercaderia", "SELECT NUMSUCURSAL, DESSUCURSAL, NUMVENTA, FECHAVENTA, CLIENTE, CODIGOBARRA, DESPRODUCTO, VENDIDO, ENTREGADO, VENDIDO - ENTREGADO AS PENDIENTE FROM (" &
+            "SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(V.NUMVENTA) AS NUMVENTA, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, " &
+            "V.FECHAVENTA AS FECHAORDEN, LTRIM(RTRIM(ISNULL(C.APELLIDO, '')) + ' ' + RTRIM(ISNULL(C.NOMBRE, ''))) AS CLIENTE, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, " &
+            "RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, SUM(ISNULL(D.CANTIDADVENTA, 0)) AS VENDIDO, ISNULL((SELECT SUM(E.CANTIDAD) FROM VENTASENTREGA E " &
+            "WHERE E.CODVENTA = V.CODVENTA AND E.CODPRODUCTO = P.CODPRODUCTO), 0) AS ENTREGADO FROM VENTAS V INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE LEFT JOIN CLIENTES C ON C.CODCLIENTE = V.CODCLIENTE " &
+            "LEFT JOIN RUBROCLIENTE RP ON RP.CODRUBROCLIENTE = C.CODRUBROCLIENTE LEFT JOIN VENDEDOR VN ON VN.CODVENDEDOR = V.CODVENDEDOR " &
+            "LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 " & condiciones &
+            " GROUP BY S.NUMSUCURSAL, S.DESSUCURSAL, V.CODVENTA, V.NUMVENTA, V.FECHAVENTA, C.APELLIDO, C.NOMBRE, P.CODPRODUCTO, P.CODIGOBARRA, P.DESPRODUCTO" &
+            ") X ORDER BY NUMSUCURSAL, FECHAORDEN, NUMVENTA, CODIGOBARRA",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "TIPOVENTA", tipoVenta)
+    End Function
+
+#End Region
+
+#Region " Comisiones por cobros "
+
+    ''' <summary>
+    ''' Comisión por Cobros, by form of payment: for each seller (VN) of condicionVendedor, what the
+    ''' receipts of the dates applied to its invoices by the receipt's form of payment, and its
+    ''' commission at the seller's percentage.
+    ''' </summary>
+    Public Function InfComisionResumenFormaPago(ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                                ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal decimales As Integer,
+                                                ByVal condicionVendedor As String) As DataSet
+        Return LlenarInforme("ComisionResumenFp", "SELECT NUMVENDEDOR, DESVENDEDOR, FORMAPAGO, PORCOMISION, SUM(IMPORTE) AS COBRADO, " &
+            "ROUND(SUM(IMPORTE) * PORCOMISION / 100, @DECIMALES) AS COMISION, @DESEMPRESA AS EMPRESA FROM (SELECT VN.NUMVENDEDOR, RTRIM(VN.DESVENDEDOR) AS DESVENDEDOR, " &
+            "ISNULL(VN.PORCOMISION, 0) AS PORCOMISION, ISNULL((SELECT RTRIM(TF.DESFORCOBRO) FROM TIPOFORMACOBRO TF WHERE TF.CODFORCOBRO = CB.CODFORCOBRO), '') AS FORMAPAGO, " &
+            "FA.IMPORTE " & Cobros() & condicionVendedor & ") X GROUP BY NUMVENDEDOR, DESVENDEDOR, FORMAPAGO, PORCOMISION ORDER BY NUMVENDEDOR, FORMAPAGO",
+            "@CODEMPRESA", codEmpresa, "@DESEMPRESA", desEmpresa, "@DECIMALES", decimales, "@DESDE", Fecha(fechaDesde), "@HASTA", Fecha(fechaHasta),
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+    ''' <summary>
+    ''' Comparativo de Comisión (Cobranzas por Vendedor y Venta): for each seller (VN) of
+    ''' condicionVendedor, what it sold in the dates and what the receipts of the dates applied to its
+    ''' invoices, and its commission on each at its percentage.
+    ''' </summary>
+    Public Function infComparativoComision(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                           ByVal condicionVendedor As String) As DataSet
+        Return LlenarInforme("ComparativoComision", "SELECT RTRIM(VN.NUMVENDEDOR) AS NUMVENDEDOR, RTRIM(VN.DESVENDEDOR) AS DESVENDEDOR, ISNULL(VN.PORCOMISION, 0) AS PORCOMISION, " &
+            "VENDIDO, COBRADO, ROUND(VENDIDO * ISNULL(VN.PORCOMISION, 0) / 100, 0) AS COMISIONVENTA, ROUND(COBRADO * ISNULL(VN.PORCOMISION, 0) / 100, 0) AS COMISIONCOBRO FROM (" &
+            "SELECT VN.CODVENDEDOR, ISNULL((SELECT SUM(V.TOTALVENTA) FROM VENTAS V WHERE V.CODVENDEDOR = VN.CODVENDEDOR AND ISNULL(V.ESTADO, 0) <> 5 " &
+            "AND V.FECHAVENTA >= @DESDE AND V.FECHAVENTA < DATEADD(DAY, 1, @HASTA)), 0) AS VENDIDO, ISNULL((SELECT SUM(FA.IMPORTE) FROM COBRANZAS CB " &
+            "INNER JOIN FACTURAAFECTADA FA ON FA.CODCOBRANZA = CB.CODCOBRANZA INNER JOIN VENTAS V ON V.CODVENTA = FA.CODVENTA WHERE V.CODVENDEDOR = VN.CODVENDEDOR " &
+            "AND CB.FECHACOBRO >= @DESDE AND CB.FECHACOBRO < DATEADD(DAY, 1, @HASTA)), 0) AS COBRADO FROM VENDEDOR VN WHERE VN.CODEMPRESA = @EMPRESA " & condicionVendedor &
+            ") X INNER JOIN VENDEDOR VN ON VN.CODVENDEDOR = X.CODVENDEDOR WHERE VENDIDO <> 0 OR COBRADO <> 0 ORDER BY NUMVENDEDOR",
+            "@DESDE", Fecha(fechaDesde), "@HASTA", Fecha(fechaHasta), "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta,
+            "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta)
+    End Function
+
+#End Region
+
+#Region " Productos y componentes "
+
+    ''' <summary>
+    ''' Control de Productos/Componentes: the products (P) of the codes of condiciones that have a
+    ''' recipe (PRODUCCIONRECETA) with, in detail (detalle 1), each component (C) and its quantity,
+    ''' or (2) a row a product with how many components it has.
+    ''' </summary>
+    Public Function infControlProdComponentes(ByVal desde As String, ByVal hasta As String, ByVal condiciones As String, ByVal detalle As Long) As DataSet
+        Dim desdeReceta As String = "FROM PRODUCTOS P INNER JOIN PRODUCCIONRECETA RE ON RE.CODPRODUCTO = P.CODPRODUCTO INNER JOIN PRODUCCIONRECETADET D ON D.CODRECETA = RE.CODRECETA " &
+            "INNER JOIN PRODUCTOS C ON C.CODPRODUCTO = D.CODPRODUCTO WHERE P.CODEMPRESA = @EMPRESA " & condiciones
+        Dim consulta As String
+        If detalle = 1 Then
+            consulta = "SELECT RTRIM(P.CODIGOORIGINAL) AS CODIGOORIGINAL, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, RTRIM(RE.NUMRECETA) AS NUMRECETA, " &
+                "RTRIM(C.CODIGOORIGINAL) AS CODIGOCOMPONENTE, RTRIM(C.DESPRODUCTO) AS DESCOMPONENTE, ISNULL(D.CANTIDAD, 0) AS CANTIDAD " & desdeReceta &
+                " ORDER BY CODIGOORIGINAL, NUMRECETA, CODIGOCOMPONENTE"
+        Else
+            consulta = "SELECT RTRIM(P.CODIGOORIGINAL) AS CODIGOORIGINAL, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, COUNT(*) AS COMPONENTES " & desdeReceta &
+                " GROUP BY P.CODIGOORIGINAL, P.DESPRODUCTO ORDER BY CODIGOORIGINAL"
+        End If
+        Return LlenarInforme("ControlProdComponentes", consulta, "DESDE", desde, "HASTA", hasta, "DETALLE", detalle)
+    End Function
+
+#End Region
+
+#Region " Control de documentos "
+
+    ''' <summary>
+    ''' Control de Documentos: the sales (V) of the branches (S), dates, numbers, voucher types (TC),
+    ''' sellers (VE) and customers' segments (RP) of condiciones, each with its total, what is owed
+    ''' of it and whether it was voided (ESTADO 1); conSaldo keeps those with a balance, anulados
+    ''' the voided ones.
+    ''' </summary>
+    Public Function infControlDocumentos(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                         ByVal condiciones As String, ByVal conSaldo As Boolean, ByVal anulados As Boolean) As DataSet
+        Return LlenarInforme("ControlDocumentos", "SELECT * FROM (SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
+            "ISNULL(RTRIM(TC.DESCOMPROBANTE), '') AS DESCOMPROBANTE, RTRIM(V.NUMVENTA) AS NUMVENTA, V.FECHAVENTA AS FECHAORDEN, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, " &
+            "LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, ISNULL(RTRIM(VE.DESVENDEDOR), '') AS DESVENDEDOR, ISNULL(V.TOTALVENTA, 0) AS TOTAL, " &
+            "ISNULL((SELECT SUM(FC.SALDOCUOTA) FROM FACTURACOBRAR FC WHERE FC.CODVENTA = V.CODVENTA), 0) AS SALDO, " &
+            "CASE ISNULL(V.ESTADO, 0) WHEN 1 THEN 'ANULADO' ELSE '' END AS ESTADO FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE LEFT JOIN VENDEDOR VE ON VE.CODVENDEDOR = V.CODVENDEDOR " &
+            "LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE LEFT JOIN RUBROCLIENTE RP ON RP.CODRUBROCLIENTE = CL.CODRUBROCLIENTE " &
+            "WHERE V.CODEMPRESA = @EMPRESA " & If(anulados, "AND V.ESTADO = 1 ", "") & condiciones & ") X " & If(conSaldo, "WHERE SALDO > 0 ", "") &
+            "ORDER BY NUMSUCURSAL, FECHAORDEN, NUMVENTA",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Movimientos extraordinarios "
+
+    ''' <summary>
+    ''' Movimientos Extraordinarios: the stock movements outside purchases and sales, the adjustments
+    ''' (A) of the branches (S) of the company, a row a product, with their voucher, quantity and cost;
+    ''' in the order of orden (the screen's columns), else by branch and voucher.
+    ''' </summary>
+    Public Function infMovimientosExtraordinarios(ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return LlenarInforme("MovimientosExtraordinarios", "SELECT * FROM (SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
+            "RTRIM(A.NUMAJUSTE) AS NROCOMPROBANTE, ISNULL(RTRIM(TC.DESCOMPROBANTE), '') AS TIPOCOMPROBANTE, CONVERT(VARCHAR(10), A.FECHAAJUSTE, 103) AS FECHA, " &
+            "RTRIM(P.CODIGOBARRA) AS CODIGO, RTRIM(P.DESPRODUCTO) AS DETALLE, ISNULL(D.CANTIDADAJUSTE, 0) AS CANTIDAD, " &
+            "ISNULL(D.CANTIDADAJUSTE, 0) * ISNULL(D.COSTOPROMEDIO, 0) AS TOTALMOVIMIENTO FROM AJUSTE A INNER JOIN AJUSTEDETALLE D ON D.CODAJUSTE = A.CODAJUSTE " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = A.CODSUCURSAL " &
+            "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = A.CODCOMPROBANTE WHERE A.CODEMPRESA = @EMPRESA " & condiciones & ") X" &
+            Ordenado("NUMSUCURSAL, NROCOMPROBANTE", orden))
+    End Function
+
+#End Region
+
+#Region " Comisión de profesionales "
+
+    ''' <summary>
+    ''' Comisión de Profesionales: the sales (V) of the dates of condiciones that name a professional
+    ''' (CP, the customer CODCLIENTEPROFESIONAL), with the professional's commission at the sale's
+    ''' percentage (COMISIONPROFESIONAL); by professional, then in the screen's order.
+    ''' </summary>
+    Public Function infComisionProfesionales(ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                             ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return LlenarInforme("ComisionProfesionales", "SELECT * FROM (SELECT RTRIM(CP.NUMCLIENTE) AS NUMPROFESIONAL, " &
+            "LTRIM(RTRIM(ISNULL(CP.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CP.NOMBRE, ''))) AS PROFESIONAL, ISNULL(RTRIM(TC.NUMTIPOCOMPRO), '') AS NUMTIPOCOMPROORDEN, " &
+            "RTRIM(V.NUMVENTA) AS NUMVENTA, V.FECHAVENTA AS FECHAVENTAORDEN, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, RTRIM(CL.NUMCLIENTE) AS NUMCLIENTEORDEN, " &
+            "LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, ISNULL(V.TOTALVENTA, 0) AS TOTALVENTA, " &
+            "ISNULL(V.COMISIONPROFESIONAL, 0) AS PORCENTAJE, ROUND(ISNULL(V.TOTALVENTA, 0) * ISNULL(V.COMISIONPROFESIONAL, 0) / 100, 0) AS COMISION " &
+            "FROM VENTAS V INNER JOIN CLIENTES CP ON CP.CODCLIENTE = V.CODCLIENTEPROFESIONAL LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE " &
+            "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 1 " & condiciones & ") X" &
+            Ordenado("NUMPROFESIONAL", orden), "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
+    End Function
+
+#End Region
+
+#Region " Productos bonificados "
+
+    ''' <summary>
+    ''' Productos Bonificados: the lines (VD) of the sales (V) of the branches (S), customers (CLI,
+    ''' route R), products (PRO, supplier P), sellers (VEN) and dates of condiciones that carry a
+    ''' discount (condiciones: 100% given, or a part granted), with what the discount took.
+    ''' </summary>
+    Public Function infRangoBonificados(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                        ByVal condiciones As String, ByVal titulo As String) As DataSet
+        Return LlenarInforme("Bonificados", "SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(V.NUMVENTA) AS NUMVENTA, " &
+            "CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, RTRIM(CLI.NUMCLIENTE) AS NUMCLIENTE, LTRIM(RTRIM(ISNULL(CLI.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CLI.NOMBRE, ''))) AS CLIENTE, " &
+            "ISNULL(RTRIM(VEN.DESVENDEDOR), '') AS DESVENDEDOR, RTRIM(PRO.CODIGOBARRA) AS CODIGOBARRA, RTRIM(PRO.DESPRODUCTO) AS DESPRODUCTO, ISNULL(VD.CANTIDADVENTA, 0) AS CANTIDAD, " &
+            "ISNULL(VD.PRECIOVENTABRUTO, 0) AS PRECIO, ISNULL(VD.[DESC], 0) AS DESCUENTO, " &
+            "ROUND(ISNULL(VD.CANTIDADVENTA, 0) * ISNULL(VD.PRECIOVENTABRUTO, 0) * ISNULL(VD.[DESC], 0) / 100, 0) AS BONIFICADO " &
+            "FROM VENTAS V INNER JOIN VENTASDETALLE VD ON VD.CODVENTA = V.CODVENTA INNER JOIN PRODUCTOS PRO ON PRO.CODPRODUCTO = VD.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN CLIENTES CLI ON CLI.CODCLIENTE = V.CODCLIENTE LEFT JOIN RUTAS R ON R.CODRUTA = CLI.CODRUTA " &
+            "LEFT JOIN PROVEEDOR P ON P.CODPROVEEDOR = PRO.CODPROVEEDOR LEFT JOIN VENDEDOR VEN ON VEN.CODVENDEDOR = V.CODVENDEDOR " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 1 " & condiciones & " ORDER BY NUMSUCURSAL, V.FECHAVENTA, NUMVENTA, VD.LINEANUMERO",
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "TITULO", titulo)
+    End Function
+
+#End Region
+
 End Class
 End Namespace
