@@ -80,5 +80,23 @@ Partial Public Class Informes
         Return New ArrayList(lineas.DefaultView)
     End Function
 
+    ''' <summary>The cash sale screen's ticket (VentasCaja): ImprimirTicket_NUEVO with no collector, change, port or timbrado handed in (the sale's timbrado is printed).</summary>
+    Public Sub ImprimirBoletaVenta(ByVal impresora As String, ByVal codVenta As Long, ByVal codSucursal As Long, ByVal canDecimales As Integer, ByVal codEmpresa As Long,
+                                   ByVal texto As String)
+        ImprimirTicket_NUEVO(impresora, codVenta, codSucursal, "", canDecimales, codEmpresa, "0", "", "", "", "", texto:=texto)
+    End Sub
+
+    ''' <summary>The cash sale screen's electronic ticket: the same ticket, which prints the document's CDC.</summary>
+    Public Sub ImprimirBoletaVentaElectronica(ByVal impresora As String, ByVal codVenta As Long, ByVal codSucursal As Long, ByVal canDecimales As Integer,
+                                              ByVal codEmpresa As Long, ByVal texto As String)
+        ImprimirBoletaVenta(impresora, codVenta, codSucursal, canDecimales, codEmpresa, texto)
+    End Sub
+
+    ''' <summary>The cash sale screen's self-invoice (impFacturaNuevoFormato2): the sale's invoice as impFacturaNuevoFormato gives it.</summary>
+    Public Function impFacturaNuevoFormato2(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long,
+                                            ByVal desSucursal As String, ByVal codVenta As Long, ByVal canDecimales As Integer) As DataSet
+        Return impFacturaNuevoFormato(esquema, codEmpresa, desEmpresa, codSucursal, desSucursal, codVenta, canDecimales)
+    End Function
+
 End Class
 End Namespace

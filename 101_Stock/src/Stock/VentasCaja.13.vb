@@ -187,7 +187,7 @@ Partial Public Class VentasCaja
             ' A Tag of 0 means no branch has this number. Focus is returned so the code can be
             ' corrected.
             If TextBox17.Tag = 0 Then
-                Me.Mensaje("Codigo no existe...Verifique!!!")
+                Mensaje("Codigo no existe...Verifique!!!")
                 TextBox17.Focus()
                 Exit Sub
             Else
@@ -352,7 +352,7 @@ Partial Public Class VentasCaja
         End If
     End Sub
     Public Sub CargarCliente()
-        Dim clientemostrador As New ClienteMostrador
+        Dim clientemostrador As New ClienteMostrador2
         Dim sentFuncion As New Funcion.Funcion
 
         ' Reset so a key left from an earlier lookup is not mistaken for a new choice.

@@ -292,7 +292,7 @@ Partial Public Class VentasCaja
     Sub CargarDetallebasePresupuesto()
         limpiarDetalle()
         myDataSet = New DataSet()
-        dr = drDetalle(codventaBase)
+        dr = sentVentas.drDetalle(codventaBase)
         MakeTable()
         Try
             While dr.Read()

@@ -297,7 +297,7 @@ Partial Public Class VentasCaja
 
             Traerdatosempresa()
             '********** Fin de - Verifica si hay descuento
-            Principal.CargarParametrosContables()
+            Principal.ParametrosContables()
             '********** Grabando LA Venta ****************************
             If Me.cmdGrabar.Text = "&Grabar" Then
                 '*************************************************************
@@ -317,7 +317,7 @@ Partial Public Class VentasCaja
                     Mensaje("Registro grabado con Numero de Comprobante: " & numero)
                 Else
                     Mensaje("Registro grabado correctamente")
-                    Dim CANT As Integer = Funcion.sentFuncion.ExecuteScalar("SELECT COUNT(TC.CODCOMPROBANTE) FROM TIPOCOMPROBANTE TC WHERE TC.CODEMPRESA = " & Principal.EmpCodigo & " AND TC.CODCOMPROBANTE= " & TextBox3.Tag & "  AND ISNULL(TC.VENTAS,0) = 1 AND ISNULL(TC.ENVIOSET,0) = 1 ")
+                    Dim CANT As Integer = sentFuncion.ExecuteScalar("SELECT COUNT(TC.CODCOMPROBANTE) FROM TIPOCOMPROBANTE TC WHERE TC.CODEMPRESA = " & Principal.EmpCodigo & " AND TC.CODCOMPROBANTE= " & TextBox3.Tag & "  AND ISNULL(TC.VENTAS,0) = 1 AND ISNULL(TC.ENVIOSET,0) = 1 ")
                     If CANT <> 0 Then
                         EnviarComprobanteElectronico(TextBox1.Text.Trim(), TextBox17.Tag)
                     End If
@@ -362,15 +362,15 @@ Partial Public Class VentasCaja
                 Call cmdImprimirTicket_Click(Me, Nothing)
             End If
             btnEnviar.Visible = False
-            Dim cant2 As Integer = Funcion.sentFuncion.ExecuteScalar("SELECT COUNT(TC.CODCOMPROBANTE) FROM TIPOCOMPROBANTE TC WHERE TC.CODEMPRESA = " & Principal.EmpCodigo & " AND TC.CODCOMPROBANTE= " & TextBox3.Tag & "  AND ISNULL(TC.VENTAS,0) = 1 AND ISNULL(TC.REMISION,0) = 1 ")
+            Dim cant2 As Integer = sentFuncion.ExecuteScalar("SELECT COUNT(TC.CODCOMPROBANTE) FROM TIPOCOMPROBANTE TC WHERE TC.CODEMPRESA = " & Principal.EmpCodigo & " AND TC.CODCOMPROBANTE= " & TextBox3.Tag & "  AND ISNULL(TC.VENTAS,0) = 1 AND ISNULL(TC.REMISION,0) = 1 ")
 
             If cant2 >= 1 Then
-                Dim Aprobado = Funcion.sentFuncion.ExecuteScalar("SELECT ISNULL(MAX(ESTADOSET),'') FROM VENTASDE WHERE CODVENTA = " & TextBox1.Text.Trim()).ToUpper()
+                Dim Aprobado = sentFuncion.ExecuteScalar("SELECT ISNULL(MAX(ESTADOSET),'') FROM VENTASDE WHERE CODVENTA = " & TextBox1.Text.Trim()).ToUpper()
                 If Aprobado = "APROBADO" Then
                     btnEnviar.Visible = False
                 Else
                     Principal.ModuloCodigo = "ENVIAR COMPROBANTE A LA SET"
-                    Dim Resultado3 = Funcion.sentFuncion.Entrar_OpciondeMenu(Principal.UsuCodigo, Principal.ModuloCodigo, Principal.EmpCodigo, Principal.NumSistemas)
+                    Dim Resultado3 = sentFuncion.Entrar_OpciondeMenu(Principal.UsuCodigo, Principal.ModuloCodigo, Principal.EmpCodigo, Principal.NumSistemas)
 
                     If Resultado3 = 0 Then
                         btnEnviar.Visible = False

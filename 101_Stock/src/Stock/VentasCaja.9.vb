@@ -143,7 +143,7 @@ Partial Public Class VentasCaja
             TextBox12.DataBindings.Add(New Binding("Text", sentIvaPredeterminado, "Table.CODIVA"))
 
             ' Val of an empty text gives 0, so a missing default VAT code looks up code 0.
-            sentDescIva = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text), EmpCodigo)
+            sentDescIva = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", sentDescIva, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", sentDescIva, "Table.COHEFICIENTE"))
             TxtMoneda22.DataBindings.Clear()
