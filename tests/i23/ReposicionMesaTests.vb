@@ -4,7 +4,9 @@ Imports Xunit
 ''' <summary>
 ''' The data parts that the screens M and O are the first to call: the automatic transfers of a
 ''' replenishment (Orden de Compra por Reposición), a restaurant table's account (the Mesa screens) and
-''' a product's stock in all the company's branches (the preparation orders).
+''' a product's stock in all the company's branches (the preparation orders), the motel's sale
+''' after a stay (FrmVentaPostEstadia, FrmFacturacionHabitacion) a room's overnight hours (MovimientoHabitacion2)
+''' and the rooms' sales posted to the motel's webhook (FrmHabitaciones).
 ''' </summary>
 <CollectionDefinition("i23")>
 Public Class I23Collection
@@ -76,6 +78,71 @@ Public Class ReposicionMesaTests
                  "DELETE FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 23001 " &
                  "INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, CANTIDAD) VALUES (23001, 231, 4.5), (23001, 232, -1), (23001, 233, 100)")
         Assert.Equal(3.5D, New SentVentas.Ventas().ExistenciaTotalProducto(23001, 1))
+    End Sub
+
+    <Fact>
+    Public Sub VentaMotel_NumeraDescuentaStockDeSuSucursalYCobra()
+        Ejecutar("DELETE FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 23001 DELETE FROM DETPC WHERE IP = 'I23' AND CODCOMPROBANTE = 246 " &
+                 "UPDATE PRODUCTOS SET ACTUALIZARSTOCK = 1 WHERE CODPRODUCTO = 23001 " &
+                 "INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, CANTIDAD) VALUES (23001, 232, 10) " &
+                 "INSERT INTO DETPC (IP, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, ULTIMO) VALUES ('I23', 1, 1, 246, 41)")
+        Dim lineas As New DataTable
+        For Each columna As String In {"CodProducto", "CodMoneda", "Cantidad", "PrecioVentaBruto", "PrecioVentaNeto", "PrecioVentaLista", "CostoPromedio", "UltimoCosto", "PorIva",
+                                       "PorDesc", "PorcenComi", "CodSucursalStock"}
+            lineas.Columns.Add(columna, GetType(Decimal))
+        Next
+        lineas.Columns.Add("Descripcion")
+        lineas.Rows.Add(23001, 1, 2, 55, 50, 55, 9, 10, 10, 0, 0, 232, "PRODUCTO I23")
+        Dim cobros As New DataTable
+        For Each columna As String In {"Linea", "CodFormaCobro", "Importe", "CodMoneda", "Cotizacion1", "Cotizacion2"}
+            cobros.Columns.Add(columna, GetType(Decimal))
+        Next
+        cobros.Rows.Add(1, 1, 110, 1, 1, 1)
+        Dim codigo As Long = New SentVentas.Ventas().InsertarVentaPostEstadia(1, 1, 1, 1, 23001, 246, Today, 1, 1, 23, "I23", 1, 1, 1, "001", "002", "12345", 1, 5, lineas, cobros,
+                                                                               False, 0, "", 7)
+        Assert.True(codigo > 0)
+        Assert.Equal("0010020000042|110.00|10.00|7|42", CStr(Ejecutar("SELECT RTRIM(V.NUMVENTA) + '|' + CAST(V.TOTALVENTA AS VARCHAR(20)) + '|' + CAST(V.TOTALIVA AS VARCHAR(20)) + '|' + " &
+                                                                     "CAST(V.CODHABITACION AS VARCHAR(9)) + '|' + CAST(D.ULTIMO AS VARCHAR(9)) FROM VENTAS V, DETPC D " &
+                                                                     "WHERE V.CODVENTA = " & codigo & " AND D.IP = 'I23' AND D.CODCOMPROBANTE = 246")))
+        Assert.Equal(8D, CDec(Ejecutar("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 23001 AND CODSUCURSAL = 232")))
+        Assert.Equal(110D, CDec(Ejecutar("SELECT F.IMPORTE FROM CAJAFORMACOBRO F INNER JOIN CAJAFACTURASCOBRADAS C ON C.CODINGRESO = F.CODINGRESO WHERE C.CODVENTA = " & codigo)))
+    End Sub
+
+    <Fact>
+    Public Sub Dormida_SuHorarioPasaLaMedianoche()
+        Dim hoy As Date = Today
+        Ejecutar("DELETE FROM DORMIDAHORARIO WHERE CODSUCURSAL = 231 DELETE FROM DIAS WHERE CODDIA = 231 " &
+                 "INSERT INTO DIAS (CODDIA, NUMDIA, DESDIA, CODEMPRESA) VALUES (231, '" & Weekday(hoy, FirstDayOfWeek.Sunday) & "', 'HOY', 1) " &
+                 "INSERT INTO DORMIDAHORARIO (CODDORMIDAHORARIO, CODDIA, HORAINICIO, HORAFIN, ACTIVO, CODSUCURSAL, CODEMPRESA) VALUES (231, 231, '22:00', '06:00', 1, 231, 1)")
+        Dim habitacion As New SentHabitacion.Habitacion
+        Assert.Equal(hoy.AddDays(1).AddHours(6), habitacion.FinHorarioDormida(1, 231, hoy.AddHours(23.5)).Value)
+        Assert.Equal(hoy.AddHours(6), habitacion.FinHorarioDormida(1, 231, hoy.AddHours(1)).Value)
+        Assert.False(habitacion.FinHorarioDormida(1, 231, hoy.AddHours(12)).HasValue)
+    End Sub
+
+    <Fact>
+    Public Sub Webhook_PublicaCadaVentaDeHabitacionUnaVez()
+        Ejecutar("UPDATE VENTAS SET WEBHOOKESTADO = 1 WHERE CODHABITACION IS NOT NULL " &
+                 "INSERT INTO VENTAS (CODVENTA, CODEMPRESA, NUMVENTA, FECHAVENTA, CODHABITACION, TOTALVENTA) VALUES (23901, 1, '23901', GETDATE(), 7, 110)")
+        Dim puerto As Integer = New Random().Next(30000, 40000)
+        Dim recibidos As New List(Of String)
+        Using servidor As New Net.HttpListener
+            servidor.Prefixes.Add("http://localhost:" & puerto & "/")
+            servidor.Start()
+            Dim escucha = Threading.Tasks.Task.Run(Sub()
+                                                      Dim contexto = servidor.GetContext()
+                                                      recibidos.Add(contexto.Request.Headers("Authorization") & " " & New IO.StreamReader(contexto.Request.InputStream).ReadToEnd())
+                                                      contexto.Response.Close()
+                                                  End Sub)
+            Dim ventas As New SentVentas.Ventas
+            ventas.ProcesarWebhooksPendientes("http://localhost:" & puerto & "/", "T23", 3)
+            escucha.Wait(5000)
+            ventas.ProcesarWebhooksPendientes("http://localhost:" & puerto & "/", "T23", 3)
+        End Using
+        Assert.Single(recibidos)
+        Assert.StartsWith("Bearer T23 {""codVenta"":23901,""numVenta"":""23901""", recibidos(0))
+        ' Sent once: the second pass finds it sent and posts nothing (a post would have failed and counted a retry).
+        Assert.Equal("1|0", CStr(Ejecutar("SELECT CAST(WEBHOOKESTADO AS VARCHAR(9)) + '|' + CAST(ISNULL(WEBHOOKREINTENTOS, 0) AS VARCHAR(9)) FROM VENTAS WHERE CODVENTA = 23901")))
     End Sub
 
 End Class
