@@ -78,4 +78,24 @@ Public Class PromocionesGallinasTests
         Dim rango As DataRow = transferencias.CargarRangosGenerados(25, 0).Rows(0)
         Assert.Equal("T25|0001|0003|2|3", String.Join("|", rango("NUMTRANSFERENCIA"), rango("Rango1"), rango("Rango2"), rango("Cantidad"), rango("CantidadTotal")))
     End Sub
+
+    <Fact>
+    Public Sub ChequesYDocumentoDelCliente_QueLosPresupuestosVerifican()
+        Ejecutar("INSERT INTO CLIENTES (CODCLIENTE, CODEMPRESA, NUMCLIENTE, RUC, NUMCEDULA) VALUES (2501, 1, 'C2501', '', '') " &
+                 "INSERT INTO ESTADOCHEQUE (CODESTADO, CODEMPRESA, NUMESTADO, DESESTADO) VALUES (2501, 1, '0', 'EN CARTERA'), (2502, 1, '3', 'RECHAZADO') " &
+                 "INSERT INTO COBRANZAS (CODCOBRANZA, CODEMPRESA, CODCLIENTE) VALUES (2501, 1, 2501) " &
+                 "INSERT INTO CHEQUERECIBIDO (CODCOBRANZA, CODEMPRESA, CODESTADO, NUMCHEQUE, FECHAVCTO) VALUES " &
+                 "(2501, 1, 2502, 'R1', '20260101'), (2501, 1, 2501, 'V1', '20260101'), (2501, 1, 2501, 'F1', DATEADD(DAY, 30, GETDATE()))")
+        Dim funciones As New Funcion.Funcion
+        ' One bounced cheque; of the two in the portfolio only the one already due counts as not deposited.
+        Assert.Equal("1", funciones.ChequeRechazado("C2501", 1))
+        Assert.Equal("1", funciones.ChequeNodepositado("C2501", 1))
+        Assert.Equal("0", funciones.ChequeRechazado("C9999", 1))
+        ' Type 0 sets the RUC, type 1 the identity number; an unknown customer is not updated.
+        Dim ventas As New SentVentas.Ventas
+        Assert.True(ventas.ActualizaRucCI(2501, "80012345-6", "", 0, 1))
+        Assert.True(ventas.ActualizaRucCI(2501, "", "1234567", 1, 1))
+        Assert.False(ventas.ActualizaRucCI(9999, "1-1", "", 0, 1))
+        Assert.Equal("80012345-6|1234567", CStr(Ejecutar("SELECT RTRIM(RUC) + '|' + RTRIM(NUMCEDULA) FROM CLIENTES WHERE CODCLIENTE = 2501")))
+    End Sub
 End Class
