@@ -390,5 +390,27 @@ Partial Public Class Informes
         Return Hoja(cabecera, detalle)
     End Function
 
+    ''' <summary>
+    ''' The tinting order's ticket (Tintometrico): the order (TINTOMETRICO) and its colours, each with its base,
+    ''' brand and size, printed on the printer given as the quote's printed form (Reportes.infPresupuestonuevo)
+    ''' lays a document out: the order's number and date, the customer and the preparer, a line a colour.
+    ''' </summary>
+    Public Sub ImprimirBoletaVenta(ByVal impresora As String, ByVal carpeta As String, ByVal codEmpresa As Long, ByVal codSucursal As Long, ByVal desEmpresa As String,
+                                   ByVal codTintometrico As Long, ByVal numCliente As String, ByVal desCliente As String)
+        Dim desSucursal As String = Escalar("SELECT RTRIM(DESSUCURSAL) FROM SUCURSAL WHERE CODSUCURSAL = @CODIGO", codSucursal)
+        Dim cabecera As String = "SELECT @EMPRESADES AS Campo1, @SUCURSALDES AS Campo2, RTRIM(MAX(T.NROPRESUPUESTO)) AS Campo3, CONVERT(VARCHAR(10), MAX(T.FECHATINTOMETRICO), 103) AS Campo4, " &
+            "@CLIENTE AS Campo5, '' AS Campo6, '' AS Campo7, RTRIM(ISNULL(MAX(P.DESPREPARADOR), '')) AS Campo8, 'TINTOMETRICO' AS Campo9, 0 AS Numero1, " &
+            "ROUND(SUM(ISNULL(T.CANTIDAD, 0) * ISNULL(T.MONTO, 0)), @DECIMALES) AS Numero2, 0 AS Numero3, 0 AS Numero4, ROUND(SUM(ISNULL(T.CANTIDAD, 0) * ISNULL(T.MONTO, 0)), @DECIMALES) AS Numero5 " &
+            "FROM TINTOMETRICO T LEFT JOIN PREPARADOR P ON P.CODPREPARADOR = T.CODPREPARADOR WHERE T.CODTINTOMETRICO = @CODIGO AND T.CODEMPRESA = @EMPRESA"
+        Dim detalle As String = "SELECT RTRIM(T.CODIGOCOLOR) AS Campo1, RTRIM(ISNULL(T.OBSERVACION, '') + ' ' + ISNULL(B.DESBASE, '') + ' ' + ISNULL(L.DESLINEA, '') + ' ' + ISNULL(U.DESMEDIDA, '')) AS Campo2, " &
+            "T.CANTIDAD AS Numero1, ROUND(T.MONTO, @DECIMALES) AS Numero2, 0 AS Numero3, ROUND(T.CANTIDAD * T.MONTO, @DECIMALES) AS Numero4 FROM TINTOMETRICO T " &
+            "LEFT JOIN BASE B ON B.CODBASE = T.CODBASE LEFT JOIN LINEA L ON L.CODLINEA = T.CODLINEA LEFT JOIN UNIDADMEDIDA U ON U.CODMEDIDA = T.CODUNIDADMEDIDA " &
+            "WHERE T.CODTINTOMETRICO = @CODIGO ORDER BY T.LINEA"
+        Dim reporte As New Reportes.infPresupuestonuevo
+        reporte.SetDataSource(Comprobante(Esquema(), cabecera, detalle, codEmpresa, desEmpresa, desSucursal, codTintometrico, 0, "@CLIENTE", (numCliente & " " & desCliente).Trim))
+        reporte.PrintOptions.PrinterName = impresora
+        reporte.PrintToPrinter(1, False, 0, 0)
+    End Sub
+
 End Class
 End Namespace
