@@ -69,21 +69,6 @@ Partial Public Class Ventas
     End Function
 
 
-    ''' <summary>
-    ''' The motel's sale of a stay (FrmFacturacionHabitacion): InsertarVentaHotel with the stay and
-    ''' its room; the new sale's code, 0 when nothing was saved.
-    ''' </summary>
-    Public Function InsertarVentaMotel(ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Long, ByVal codCliente As Long,
-                                       ByVal codComprobante As Long, ByVal fechaVenta As Date, ByVal cotizacion1 As Decimal, ByVal cotizacion2 As Decimal, ByVal codVendedor As Long,
-                                       ByVal codigo_ip As String, ByVal tipoPrecio As Integer, ByVal codCondicion As Long, ByVal codLista As Long, ByVal establecimiento As String,
-                                       ByVal puntoExpedicion As String, ByVal nroTimbrado As String, ByVal numCaja As Long, ByVal codApertura As Long, ByVal codEstadia As Long,
-                                       ByVal codHabitacion As Long, ByVal detalles As DataTable, ByVal cobros As DataTable, ByVal esTicket As Boolean, ByVal codCobrador As Long,
-                                       ByVal inicioValidezTimbrado As String) As Long
-        Return InsertarVentaHotel(codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, fechaVenta, cotizacion1, cotizacion2, codVendedor, codigo_ip,
-                                  tipoPrecio, codCondicion, codLista, establecimiento, puntoExpedicion, nroTimbrado, numCaja, codApertura, codEstadia, codHabitacion, detalles,
-                                  cobros, esTicket, codCobrador, inicioValidezTimbrado)
-    End Function
-
     ''' <summary>A sale after a stay (FrmVentaPostEstadia), of the room given and no stay, as InsertarVentaMotel saves one.</summary>
     Public Function InsertarVentaPostEstadia(ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Long, ByVal codCliente As Long,
                                              ByVal codComprobante As Long, ByVal fechaVenta As Date, ByVal cotizacion1 As Decimal, ByVal cotizacion2 As Decimal, ByVal codVendedor As Long,
@@ -91,25 +76,25 @@ Partial Public Class Ventas
                                              ByVal puntoExpedicion As String, ByVal nroTimbrado As String, ByVal numCaja As Long, ByVal codApertura As Long, ByVal detalles As DataTable,
                                              ByVal cobros As DataTable, ByVal esTicket As Boolean, ByVal codCobrador As Long, ByVal inicioValidezTimbrado As String,
                                              ByVal codHabitacion As Long) As Long
-        Return InsertarVentaHotel(codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, fechaVenta, cotizacion1, cotizacion2, codVendedor, codigo_ip,
+        Return InsertarVentaMotel(codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, fechaVenta, cotizacion1, cotizacion2, codVendedor, codigo_ip,
                                   tipoPrecio, codCondicion, codLista, establecimiento, puntoExpedicion, nroTimbrado, numCaja, codApertura, 0, codHabitacion, detalles,
                                   cobros, esTicket, codCobrador, inicioValidezTimbrado)
     End Function
 
     ''' <summary>
-    ''' A cash sale of the motel in one transaction: its number (the voucher's next one of this
+    ''' The motel's sale of a stay (FrmFacturacionHabitacion), a cash sale in one transaction: its number (the voucher's next one of this
     ''' machine, DETPC, after the establishment and point of issue on an invoice), its header with
     ''' its totals (exempt, taxed, VAT of each line's rate), its lines (CodProducto, Cantidad, the
     ''' prices, costs and rates, Descripcion), each taken out of the stock of its branch
     ''' (CodSucursalStock) when the product keeps stock, and its collection in the register's
     ''' opening (Linea, CodFormaCobro, Importe, CodMoneda and rates of each payment); 0 when it fails.
     ''' </summary>
-    Private Function InsertarVentaHotel(ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Long, ByVal codCliente As Long,
-                                        ByVal codComprobante As Long, ByVal fechaVenta As Date, ByVal cotizacion1 As Decimal, ByVal cotizacion2 As Decimal, ByVal codVendedor As Long,
-                                        ByVal codigo_ip As String, ByVal tipoPrecio As Integer, ByVal codCondicion As Long, ByVal codLista As Long, ByVal establecimiento As String,
-                                        ByVal puntoExpedicion As String, ByVal nroTimbrado As String, ByVal numCaja As Long, ByVal codApertura As Long, ByVal codEstadia As Long,
-                                        ByVal codHabitacion As Long, ByVal detalles As DataTable, ByVal cobros As DataTable, ByVal esTicket As Boolean, ByVal codCobrador As Long,
-                                        ByVal inicioValidezTimbrado As String) As Long
+    Public Function InsertarVentaMotel(ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Long, ByVal codCliente As Long,
+                                       ByVal codComprobante As Long, ByVal fechaVenta As Date, ByVal cotizacion1 As Decimal, ByVal cotizacion2 As Decimal, ByVal codVendedor As Long,
+                                       ByVal codigo_ip As String, ByVal tipoPrecio As Integer, ByVal codCondicion As Long, ByVal codLista As Long, ByVal establecimiento As String,
+                                       ByVal puntoExpedicion As String, ByVal nroTimbrado As String, ByVal numCaja As Long, ByVal codApertura As Long, ByVal codEstadia As Long,
+                                       ByVal codHabitacion As Long, ByVal detalles As DataTable, ByVal cobros As DataTable, ByVal esTicket As Boolean, ByVal codCobrador As Long,
+                                       ByVal inicioValidezTimbrado As String) As Long
         Dim codVenta As Long = 0
         Dim exenta, gravada, iva As Decimal
         For Each linea As DataRow In detalles.Rows
@@ -164,6 +149,36 @@ Partial Public Class Ventas
             End Function)
         Return If(guardado, codVenta, 0)
     End Function
+
+    ''' <summary>
+    ''' Posts the rooms' sales not sent yet (VENTAS with a room, WEBHOOKESTADO 0) to the motel's
+    ''' webhook (url, with its token as bearer), each as JSON (codVenta, numVenta, fecha,
+    ''' codHabitacion, codEstadia, total); a sale whose post fails is tried again on the next pass,
+    ''' up to maxReintentos failures (0, no limit). Nothing when no url is set.
+    ''' </summary>
+    Public Sub ProcesarWebhooksPendientes(ByVal url As String, ByVal token As String, ByVal maxReintentos As Integer)
+        If String.IsNullOrWhiteSpace(url) Then Exit Sub
+        Dim pendientes As DataTable = New Funcion.Funcion().Tabla_Parametros("SELECT CODVENTA, RTRIM(ISNULL(NUMVENTA, '')) AS NUMVENTA, FECHAVENTA, CODHABITACION, " &
+            "ISNULL(CODESTADIA, 0) AS CODESTADIA, ISNULL(TOTALVENTA, 0) AS TOTALVENTA FROM VENTAS WHERE CODHABITACION IS NOT NULL AND ISNULL(WEBHOOKESTADO, 0) = 0 " &
+            "AND (@MAXIMO = 0 OR ISNULL(WEBHOOKREINTENTOS, 0) < @MAXIMO) ORDER BY CODVENTA", "@MAXIMO", maxReintentos)
+        For Each venta As DataRow In pendientes.Rows
+            Dim enviado As Boolean = False
+            Try
+                Using cliente As New Net.WebClient
+                    cliente.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+                    If token <> "" Then cliente.Headers(Net.HttpRequestHeader.Authorization) = "Bearer " & token
+                    cliente.UploadString(url, "POST", String.Format(Globalization.CultureInfo.InvariantCulture,
+                        "{{""codVenta"":{0},""numVenta"":""{1}"",""fecha"":""{2:yyyy-MM-ddTHH:mm:ss}"",""codHabitacion"":{3},""codEstadia"":{4},""total"":{5}}}",
+                        venta("CODVENTA"), venta("NUMVENTA").ToString().Replace("\", "\\").Replace("""", "\"""), venta("FECHAVENTA"), venta("CODHABITACION"),
+                        venta("CODESTADIA"), venta("TOTALVENTA")))
+                End Using
+                enviado = True
+            Catch ex As Exception
+            End Try
+            Escribir("UPDATE VENTAS SET WEBHOOKESTADO = @ESTADO, WEBHOOKREINTENTOS = ISNULL(WEBHOOKREINTENTOS, 0) + @FALLO WHERE CODVENTA = @VENTA",
+                     "@ESTADO", If(enviado, 1, 0), "@FALLO", If(enviado, 0, 1), "@VENTA", venta("CODVENTA"))
+        Next
+    End Sub
 
     ''' <summary>Runs the statement on the transaction's command with the pairs of name and value; its first value.</summary>
     Private Shared Function Valor(ByVal comando As SqlCommand, ByVal texto As String, ByVal ParamArray valores() As Object) As Object
