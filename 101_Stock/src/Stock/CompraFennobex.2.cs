@@ -15,7 +15,7 @@ namespace Stock
             //Verificar si el comprobante ya venció
             if (Operators.CompareString(TextBox3.Text, "AUC", false) == 0)
             {
-                validez = Principal.funcion.Descripcion_Tabla("convert(varchar,FECHAVALIDEZ,103)", "RANGOSACTIVOS", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(" CODCOMPROBANTE = ", TextBox3.Tag), " AND "), Conversions.ToString(Conversion.Val(TextBox4.Text))), " BETWEEN RANGO1 AND RANGO2 AND ACTIVO ")), Convert.ToString(1), Principal.EmpCodigo);
+                validez = Principal.funcion.Descripcion_Tabla("convert(varchar,FECHAVALIDEZ,103)", "RANGOSACTIVOS", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(" CODCOMPROBANTE = ", TextBox3.Tag), " AND "), Conversions.ToString(Conversion.Val(TextBox4.Text))), " BETWEEN RANGO1 AND RANGO2 AND ACTIVO ")), Convert.ToString(1), Conversions.ToString(Principal.EmpCodigo));
                 if (Operators.CompareString(validez, "0", false) != 0)
                 {
                     // Validar si la factura ya venció
@@ -411,7 +411,7 @@ namespace Stock
                                             {
                                                 if (TextBox23.Text.Trim().Length != 0)
                                                 {
-                                                    TextBox23.Text = Principal.funcion.Descripcion_Tabla("NROORDEN", "ORDENPAGO", "NROORDEN = " + Conversions.ToString(Conversion.Val(TextBox23.Text)) + " AND CODEMPRESA = " + Conversions.ToString(Principal.EmpCodigo) + " AND CODCOMPRA IS NULL ----", "", Principal.EmpCodigo);
+                                                    TextBox23.Text = Principal.funcion.Descripcion_Tabla("NROORDEN", "ORDENPAGO", "NROORDEN = " + Conversions.ToString(Conversion.Val(TextBox23.Text)) + " AND CODEMPRESA = " + Conversions.ToString(Principal.EmpCodigo) + " AND CODCOMPRA IS NULL ----", "", Conversions.ToString(Principal.EmpCodigo));
                                                     if (Operators.CompareString(TextBox23.Text, "0", false) == 0)
                                                     {
                                                         popup = WinPopup1;
@@ -442,7 +442,7 @@ namespace Stock
                                             }
                                             else
                                             {
-                                                if (!sentCompras.ModificarFormaPago((long)Math.Round(Conversion.Val(TextBox1.Text)), Conversions.ToLong(TextBox6.Tag), Principal.UsuCodigo, Principal.EmpCodigo, Conversions.ToInteger(TextBox8.Tag), Conversions.ToLong(TextBox2.Tag), Conversions.ToLong(TextBox3.Tag), TextBox4.Text, Fecha1.FechaCadena, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TxtMoneda7.TxtMonedaBase, Conversions.ToString(TxtMoneda8.Tag), Conversions.ToString(TxtMoneda11.Tag), TxtMoneda12.TxtMonedaBase, TxtMoneda10.TxtMonedaBase, TxtMoneda23.TxtMonedaBase, TextBox7.Text, detCompra, detPaganza, Principal.IpMaquina, Conversions.ToLong(TextBox11.Tag), Conversions.ToLong(TextBox12.Tag), condicionPago, detOrdenCompra, detGastoCompra, detPorcentajePrecio, detFormaPago, dtCheque, dtTarjeta, dtNotaCredito, dtRetencion, Label29.Text.Trim(), Principal.UsuDescripcion, TxtMoneda30.TxtMonedaBase, TxtMoneda33.TxtMonedaBase, candecimales, TextBox24.Text.Trim(), Conversions.ToString(cmdFormaPago.Tag), Label19.Text, Principal.SucCodigo, Principal.IpMaquina, TextBox26.Text.Trim(), AprobacionAdmin, detTarjeta, detDsn, detSimcard, TextBox23.Text.Trim()))
+                                                if (!sentCompras.ModificarFormaPago((long)Math.Round(Conversion.Val(TextBox1.Text)), Conversions.ToLong(TextBox6.Tag), Principal.UsuCodigo, Principal.EmpCodigo, Conversions.ToInteger(TextBox8.Tag), Conversions.ToLong(TextBox2.Tag), Conversions.ToInteger(TextBox3.Tag), TextBox4.Text, Fecha1.FechaCadena, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TxtMoneda7.TxtMonedaBase, Conversions.ToString(TxtMoneda8.Tag), Conversions.ToString(TxtMoneda11.Tag), TxtMoneda12.TxtMonedaBase, TxtMoneda10.TxtMonedaBase, TxtMoneda23.TxtMonedaBase, TextBox7.Text, detCompra, detPaganza, Principal.IpMaquina, Conversions.ToLong(TextBox11.Tag), Conversions.ToLong(TextBox12.Tag), condicionPago, detOrdenCompra, detGastoCompra, detPorcentajePrecio, detFormaPago, dtCheque, dtTarjeta, dtNotaCredito, dtRetencion, Label29.Text.Trim(), Principal.UsuDescripcion, TxtMoneda30.TxtMonedaBase, TxtMoneda33.TxtMonedaBase, candecimales, TextBox24.Text.Trim(), Conversions.ToString(cmdFormaPago.Tag), Label19.Text, Principal.SucCodigo, Principal.IpMaquina, TextBox26.Text.Trim(), AprobacionAdmin, detTarjeta, detDsn, detSimcard, TextBox23.Text.Trim()))
                                                 {
                                                     popup = WinPopup1;
                                                     Principal.Mensaje("El registro no se ha modificado, vuelva a intentarlo", ref popup);
@@ -494,10 +494,9 @@ namespace Stock
 
         private void ImprimirOrdenPago()
         {
-            string sCondicion = " AND O.CODCOMPRA = " + Conversions.ToString(Conversion.Val(TextBox1.Text.Trim())) + " ";
             Principal.Ver = new VerInformes();
             Principal.reporte = new infOrdenPago();
-            NewLateBinding.LateCall(Principal.reporte, null, "SetDataSource", new object[] { Principal.informe.InfOrdenPago(sCondicion) }, null, null, null, true);
+            NewLateBinding.LateCall(Principal.reporte, null, "SetDataSource", new object[] { Principal.informe.InfOrdenPago((long)Conversion.Val(TextBox1.Text.Trim())) }, null, null, null, true);
             Principal.Ver.MyCrystalReportViewer1.DisplayGroupTree = false;
             Principal.Ver.MyCrystalReportViewer1.ReportSource = RuntimeHelpers.GetObjectValue(Principal.reporte);
             Principal.Ver.WindowState = FormWindowState.Maximized;

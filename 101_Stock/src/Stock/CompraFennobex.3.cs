@@ -90,7 +90,7 @@ namespace Stock
         private void TextBox8_Validated(object sender, System.EventArgs e)
         {
             Funcion.Funcion @static = Principal.funcion;
-            string text = @static.validacion_codigo_tabla_dependiente(ref this.cmdGrabar, ref TextBox8, ref Label30, "CODSUCURSAL", "SUCURSAL", "DESSUCURSAL", "NUMSUCURSAL", Conversions.ToString(Principal.EmpCodigo));
+            string text = @static.validacion_codigo_tabla_dependiente(this.cmdGrabar, TextBox8, Label30, "CODSUCURSAL", "SUCURSAL", "DESSUCURSAL", "NUMSUCURSAL", Principal.EmpCodigo);
 
             Principal.Mensaje(text, ref WinPopup1);
             if (this.cmdGrabar.Enabled)
@@ -98,8 +98,8 @@ namespace Stock
                 TextBox12.Tag = Principal.funcion.Maximo("CODCENTRO", "CENTROCOSTO WHERE CODSUCURSAL = " + Conversions.ToString(Conversion.Val(TextBox8.Tag)) + " ");
                 if (Conversion.Val(TextBox12.Tag) != 0.0)
                 {
-                    TextBox12.Text = Principal.funcion.Descripcion_Tabla("NUMCENTRO", "CENTROCOSTO", "CODCENTRO", Conversions.ToString(Conversion.Val(TextBox12.Tag)), Principal.EmpCodigo);
-                    Label32.Text = Principal.funcion.Descripcion_Tabla("DESCENTRO", "CENTROCOSTO", "CODCENTRO", Conversions.ToString(Conversion.Val(TextBox12.Tag)), Principal.EmpCodigo);
+                    TextBox12.Text = Principal.funcion.Descripcion_Tabla("NUMCENTRO", "CENTROCOSTO", "CODCENTRO", Conversions.ToString(Conversion.Val(TextBox12.Tag)), Conversions.ToString(Principal.EmpCodigo));
+                    Label32.Text = Principal.funcion.Descripcion_Tabla("DESCENTRO", "CENTROCOSTO", "CODCENTRO", Conversions.ToString(Conversion.Val(TextBox12.Tag)), Conversions.ToString(Principal.EmpCodigo));
                 }
                 else
                 {
@@ -111,14 +111,14 @@ namespace Stock
         private void TextBox2_Validated(object sender, System.EventArgs e)
         {
             Funcion.Funcion @static = Principal.funcion;
-            string text = @static.validacion_codigo_tabla_dependiente(ref this.cmdGrabar, ref TextBox2, ref Label19, "CODPROVEEDOR", "PROVEEDOR", "RTRIM(APELLIDO) + ' ' + RTRIM(NOMBRE)", "NUMPROVEEDOR", Conversions.ToString(Principal.EmpCodigo));
+            string text = @static.validacion_codigo_tabla_dependiente(this.cmdGrabar, TextBox2, Label19, "CODPROVEEDOR", "PROVEEDOR", "RTRIM(APELLIDO) + ' ' + RTRIM(NOMBRE)", "NUMPROVEEDOR", Principal.EmpCodigo);
 
             Principal.Mensaje(text, ref WinPopup1);
             if (this.cmdGrabar.Enabled)
             {
-                TextBox24.Text = Principal.funcion.Descripcion_Tabla("RTRIM(NROTIMBRADO)", "PROVEEDOR", "NUMPROVEEDOR", TextBox2.Text, Principal.EmpCodigo);
-                TextBox26.Text = Principal.funcion.Descripcion_Tabla("ISNULL(NUMEROTOL,'')", "PROVEEDOR", "NUMPROVEEDOR", TextBox2.Text, Principal.EmpCodigo);
-                Label64.Text = Principal.funcion.Descripcion_Tabla("RTRIM(APELLIDO) + ' ' + RTRIM(NOMBRE)", "PROVEEDOR", "NUMPROVEEDOR", TextBox2.Text, Principal.EmpCodigo);
+                TextBox24.Text = Principal.funcion.Descripcion_Tabla("RTRIM(NROTIMBRADO)", "PROVEEDOR", "NUMPROVEEDOR", TextBox2.Text, Conversions.ToString(Principal.EmpCodigo));
+                TextBox26.Text = Principal.funcion.Descripcion_Tabla("ISNULL(NUMEROTOL,'')", "PROVEEDOR", "NUMPROVEEDOR", TextBox2.Text, Conversions.ToString(Principal.EmpCodigo));
+                Label64.Text = Principal.funcion.Descripcion_Tabla("RTRIM(APELLIDO) + ' ' + RTRIM(NOMBRE)", "PROVEEDOR", "NUMPROVEEDOR", TextBox2.Text, Conversions.ToString(Principal.EmpCodigo));
                 AcumuladoFacturaContado();
             }
         }
@@ -127,13 +127,13 @@ namespace Stock
         {
             Funcion.Funcion @static = Principal.funcion;
 
-            string text = @static.validacion_codigo_tabla_dependiente(ref this.cmdGrabar, ref TextBox3, ref Label20, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", Conversions.ToString(Principal.EmpCodigo));
+            string text = @static.validacion_codigo_tabla_dependiente(this.cmdGrabar, TextBox3, Label20, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", Principal.EmpCodigo);
 
             Principal.Mensaje(text, ref WinPopup1);
             if (Operators.CompareString(TextBox3.Text.Trim(), "EX", false) == 0)
             {
                 if (Principal.funcion.Validar_Tabla_cod_string("ULTIMO", "DETPC", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("CODSUCURSAL = ", TextBox8.Tag), " AND CODCOMPROBANTE = "), TextBox3.Tag), " AND IP")), Principal.IpMaquina, Conversions.ToString(Principal.EmpCodigo)))
-                    TextBox4.Text = Principal.funcion.Descripcion_Tabla("ULTIMO", "DETPC", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("CODSUCURSAL = ", TextBox8.Tag), " AND CODCOMPROBANTE = "), TextBox3.Tag), " AND IP")), Principal.IpMaquina, Principal.EmpCodigo);
+                    TextBox4.Text = Principal.funcion.Descripcion_Tabla("ULTIMO", "DETPC", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("CODSUCURSAL = ", TextBox8.Tag), " AND CODCOMPROBANTE = "), TextBox3.Tag), " AND IP")), Principal.IpMaquina, Conversions.ToString(Principal.EmpCodigo));
                 else
                 {
                     TextBox4.Text = "";
@@ -250,7 +250,7 @@ namespace Stock
         {
             Funcion.Funcion @static = Principal.funcion;
 
-            string text = @static.validacion_codigo_tabla_dependiente(ref this.cmdGrabar, ref TextBox6, ref Label21, "CODMONEDA", "MONEDA", "DESMONEDA", "NUMMONEDA", Conversions.ToString(Principal.EmpCodigo));
+            string text = @static.validacion_codigo_tabla_dependiente(this.cmdGrabar, TextBox6, Label21, "CODMONEDA", "MONEDA", "DESMONEDA", "NUMMONEDA", Principal.EmpCodigo);
 
             Principal.Mensaje(text, ref WinPopup1);
             if (Operators.CompareString(TextBox6.Text, "", false) == 0)
@@ -275,7 +275,7 @@ namespace Stock
                 flag = Principal.funcion.Validar_Tabla_cod_string("NUMRESPONSABLE", "RESPONSABLE", " NUMRESPONSABLE", TextBox7.Text, Conversions.ToString(Principal.EmpCodigo));
                 if (flag)
                 {
-                    Label29.Text = Principal.funcion.Descripcion_Tabla("DESRESPONSABLE", "RESPONSABLE", "NUMRESPONSABLE", TextBox7.Text, Principal.EmpCodigo);
+                    Label29.Text = Principal.funcion.Descripcion_Tabla("DESRESPONSABLE", "RESPONSABLE", "NUMRESPONSABLE", TextBox7.Text, Conversions.ToString(Principal.EmpCodigo));
                 }
                 else
                 {
@@ -418,7 +418,7 @@ namespace Stock
         {
             Funcion.Funcion @static = Principal.funcion;
 
-            string text = @static.validacion_codigo_tabla_dependiente(ref this.cmdGrabar, ref TextBox11, ref Label35, "CODTIPOGASTODET", "TIPOGASTODET", "DESTIPOGASTODET", "NUMTIPOGASTODET", Conversions.ToString(Principal.EmpCodigo));
+            string text = @static.validacion_codigo_tabla_dependiente(this.cmdGrabar, TextBox11, Label35, "CODTIPOGASTODET", "TIPOGASTODET", "DESTIPOGASTODET", "NUMTIPOGASTODET", Principal.EmpCodigo);
 
             Principal.Mensaje(text, ref WinPopup1);
         }
@@ -427,7 +427,7 @@ namespace Stock
         {
             Funcion.Funcion @static = Principal.funcion;
 
-            string text = @static.validacion_codigo_tabla_dependiente(ref this.cmdGrabar, ref TextBox12, ref Label32, "CODCENTRO", "CENTROCOSTO", "DESCENTRO", "NUMCENTRO", Conversions.ToString(Principal.EmpCodigo));
+            string text = @static.validacion_codigo_tabla_dependiente(this.cmdGrabar, TextBox12, Label32, "CODCENTRO", "CENTROCOSTO", "DESCENTRO", "NUMCENTRO", Principal.EmpCodigo);
 
             Principal.Mensaje(text, ref WinPopup1);
         }
@@ -437,7 +437,7 @@ namespace Stock
             var label = new System.Windows.Forms.Label();
             Funcion.Funcion @static = Principal.funcion;
 
-            string text = @static.validacion_codigo_tabla_dependiente(ref cmdAceptarOrden, ref TextBox14, ref label, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", Conversions.ToString(Principal.EmpCodigo));
+            string text = @static.validacion_codigo_tabla_dependiente(cmdAceptarOrden, TextBox14, label, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", Principal.EmpCodigo);
 
             Principal.Mensaje(text, ref WinPopup1);
         }
@@ -447,7 +447,7 @@ namespace Stock
             var label = new System.Windows.Forms.Label();
             Funcion.Funcion @static = Principal.funcion;
 
-            string text = @static.validacion_codigo_tabla_dependiente(ref cmdAceptarOrden, ref TextBox15, ref label, "CODORDENCOMPRA", "ORDENCOMPRA WHERE CODPROVEEDOR = " + Conversions.ToString(Conversion.Val(TextBox2.Tag)) + " AND CODCOMPROBANTE = " + Conversions.ToString(Conversion.Val(TextBox14.Tag)) + " AND NUMORDENCOMPRA = " + Conversions.ToString(Conversion.Val(TextBox15.Text)) + " AND CODEMPRESA = " + Conversions.ToString(Principal.EmpCodigo) + " --", "FECHAORDEN", "NUMORDENCOMPRA", Conversions.ToString(Principal.EmpCodigo));
+            string text = @static.validacion_codigo_tabla_dependiente(cmdAceptarOrden, TextBox15, label, "CODORDENCOMPRA", "ORDENCOMPRA WHERE CODPROVEEDOR = " + Conversions.ToString(Conversion.Val(TextBox2.Tag)) + " AND CODCOMPROBANTE = " + Conversions.ToString(Conversion.Val(TextBox14.Tag)) + " AND NUMORDENCOMPRA = " + Conversions.ToString(Conversion.Val(TextBox15.Text)) + " AND CODEMPRESA = " + Conversions.ToString(Principal.EmpCodigo) + " --", "FECHAORDEN", "NUMORDENCOMPRA", Principal.EmpCodigo);
 
             Principal.Mensaje(text, ref WinPopup1);
         }
@@ -456,7 +456,7 @@ namespace Stock
         {
             Funcion.Funcion @static = Principal.funcion;
 
-            string text = @static.validacion_codigo_tabla_dependiente(ref cmdAceptarGasto, ref TextBox16, ref Label41, "CODGASTO", "GASTOCOMPRA", "DESGASTO", "NUMGASTO", Conversions.ToString(Principal.EmpCodigo));
+            string text = @static.validacion_codigo_tabla_dependiente(cmdAceptarGasto, TextBox16, Label41, "CODGASTO", "GASTOCOMPRA", "DESGASTO", "NUMGASTO", Principal.EmpCodigo);
 
             Principal.Mensaje(text, ref WinPopup1);
         }

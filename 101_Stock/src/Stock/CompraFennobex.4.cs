@@ -25,7 +25,7 @@ namespace Stock
                     this.Mensajes("No ha seleccionado una impresora");
                     if (Interaction.MsgBox("Ingrese un nombre de impresora... Seleccione OK para imprimir", MsgBoxStyle.Critical | MsgBoxStyle.OkCancel, "Impresión de Comprobante") == MsgBoxResult.Ok)
                     {
-                        Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("CODSUCURSAL = ", this.TextBox8.Tag), " AND CODCOMPROBANTE = "), this.TextBox3.Tag), " AND IP")), Principal.IpMaquina, Principal.EmpCodigo);
+                        Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("CODSUCURSAL = ", this.TextBox8.Tag), " AND CODCOMPROBANTE = "), this.TextBox3.Tag), " AND IP")), Principal.IpMaquina, Conversions.ToString(Principal.EmpCodigo));
                         var doc = new System.Drawing.Printing.PrintDocument();
                         doc.PrinterSettings.PrinterName = Principal.nomImpresora;
                         if (!doc.PrinterSettings.IsValid)
@@ -76,7 +76,7 @@ namespace Stock
             //Averiguar cual es el maximo codigo de comprobante asociado al codigo de retencion
             object maximoCodComp = Principal.funcion.Maximo("CODCOMPROBANTE", "PAGORETENCION PR WHERE PR.ESTADO = 0 AND PR.CODRETEN = " + Conversions.ToString(codReten) + "  ");
 
-            Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("CODSUCURSAL = ", this.TextBox8.Tag), " AND CODCOMPROBANTE = "), maximoCodComp), " AND IP")), Principal.IpMaquina, Principal.EmpCodigo);
+            Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("CODSUCURSAL = ", this.TextBox8.Tag), " AND CODCOMPROBANTE = "), maximoCodComp), " AND IP")), Principal.IpMaquina, Conversions.ToString(Principal.EmpCodigo));
             if (Operators.CompareString(Principal.nomImpresora, "", false) == 0)
                 return;
             ruta = s.AppPath(false);
@@ -101,7 +101,7 @@ namespace Stock
 		{
 			if (this.cmdGrabar.Enabled)
 			{
-				this.TextBox26.Text = Principal.funcion.Descripcion_Tabla("ISNULL(NUMEROTOL,'')", "PROVEEDOR", "NUMEROTOL", this.TextBox26.Text, Principal.EmpCodigo);
+				this.TextBox26.Text = Principal.funcion.Descripcion_Tabla("ISNULL(NUMEROTOL,'')", "PROVEEDOR", "NUMEROTOL", this.TextBox26.Text, Conversions.ToString(Principal.EmpCodigo));
 				if (Operators.CompareString(this.TextBox26.Text, "", false) == 0)
 				{
 					string mensaje = "El PDA no existe";
@@ -111,7 +111,7 @@ namespace Stock
 				}
 				else
 				{
-					this.Label64.Text = Principal.funcion.Descripcion_Tabla("RTRIM(APELLIDO) + ' ' + RTRIM(NOMBRE)", "PROVEEDOR", "NUMEROTOL", this.TextBox26.Text, Principal.EmpCodigo);
+					this.Label64.Text = Principal.funcion.Descripcion_Tabla("RTRIM(APELLIDO) + ' ' + RTRIM(NOMBRE)", "PROVEEDOR", "NUMEROTOL", this.TextBox26.Text, Conversions.ToString(Principal.EmpCodigo));
 				}
 			}
 		}
