@@ -260,34 +260,34 @@ Partial Public Class RemisionCliente
         Return CDec(txtPrecio.Text)
     End Function
 
-    Private Sub cmdNuevo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdNuevo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNuevo.Click
         Nuevo()
     End Sub
     Private Sub cmdModificar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
     End Sub
-    Private Sub cmdGrabar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdGrabar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGrabar.Click
         Grabar()
     End Sub
-    Private Sub cmdCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancelar.Click
         Cancelar()
     End Sub
-    Private Sub cmdEliminar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdEliminar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEliminar.Click
         Eliminar()
     End Sub
-    Private Sub cmdPrimero_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdPrimero_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrimero.Click
         Primero()
     End Sub
-    Private Sub cmdAnterior_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdAnterior_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAnterior.Click
         Anterior()
     End Sub
-    Private Sub cmdSiguiente_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdSiguiente_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSiguiente.Click
         Siguiente()
     End Sub
-    Private Sub cmdUltimo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdUltimo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUltimo.Click
         Ultimo()
     End Sub
-    Private Sub cmdBuscar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdBuscar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBuscar.Click
         Buscar()
     End Sub
     Private Sub Volcar2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Volcar2.Click
@@ -343,7 +343,7 @@ Partial Public Class RemisionCliente
             e.Handled = True
         End If
     End Sub
-    Private Sub Fecha1_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+    Private Sub Fecha1_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles Fecha1.KeyPress
         Dim KeyAscii As Short = Asc(e.KeyChar)
 
         If KeyAscii = 13 Then
@@ -386,7 +386,7 @@ Partial Public Class RemisionCliente
             e.Handled = True
         End If
     End Sub
-    Private Sub TextBox13_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+    Private Sub TextBox13_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TextBox13.KeyPress
         Dim KeyAscii As Short = Asc(e.KeyChar)
 
         If KeyAscii = 13 Then

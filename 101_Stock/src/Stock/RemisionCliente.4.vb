@@ -42,7 +42,7 @@ Partial Public Class RemisionCliente
     ''' Filters keystrokes for the vehicle field. A key is dropped by setting IdTexto to 0, which
     ''' the final check turns into e.Handled = True.
     ''' </summary>
-    Private Sub txtVehiculo_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtVehiculo_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtVehiculo.KeyPress
         Dim IdTexto As Short
         IdTexto = Asc(e.KeyChar)
 
@@ -77,7 +77,7 @@ Partial Public Class RemisionCliente
         End If
     End Sub
 
-    Private Sub BtnAceptar_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub BtnAceptar_Click(sender As System.Object, e As System.EventArgs) Handles BtnAceptar.Click
         ' All three remission fields need a nonzero key in Tag before the panel can close.
         ' Otherwise the panel stays in front with focus on the cost field.
         If TxtResponsableremision.Tag = 0 Or TxtResponsablecosto.Tag = 0 Or TxtCondicionnegociacion.Tag = 0 Then
@@ -92,7 +92,7 @@ Partial Public Class RemisionCliente
         Me.cmdGrabar.Focus()
     End Sub
 
-    Private Sub cmdImprimir_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmdImprimir_Click(sender As System.Object, e As System.EventArgs) Handles cmdImprimir.Click
         Dim EEE1 As System.EventArgs
 
         ' An empty TextBox1 means the note has not been saved yet.
