@@ -147,8 +147,8 @@ Partial Public Class RemisionCliente
     End Sub
 
     Public Sub AgregarDetalle()
-        If Falta(TextBox9.Text = "", "Ingrese el Producto", TextBox9, Val(TxtMoneda3.Text) <= 0, "Ingrese la cantidad", TxtMoneda3,
-                 Val(TxtMoneda4.Text) = 0, "Ingrese el Precio", TxtMoneda4) Then
+        If Falta(TextBox9.Text = "", "Ingrese el Producto", TextBox9, TxtMoneda3.Text = "" OrElse CDec(TxtMoneda3.Text) <= 0, "Ingrese la cantidad", TxtMoneda3,
+                 TxtMoneda4.Text = "" OrElse CDec(TxtMoneda4.Text) = 0, "Ingrese el Precio", TxtMoneda4) Then
             txtFocus.Text = "nolimpia"
             Exit Sub
         End If
