@@ -196,4 +196,38 @@ Partial Public Class Ventas
                         New DataTable, "0", "1", timbrado, "0", "0", "0", "0", serie & "", inicioVigencia & "", "", "0", CLng(Val(codpresupuesto & "")))
     End Function
 
+    ''' <summary>
+    ''' The sale as the wholesale screen (VentasMayorista) hands it in: the architect's commission and
+    ''' customer and the route after the voucher, then the branch's number and the average commission;
+    ''' no payment condition, price list or driver. Saved through the full insertar, its branch as the
+    ''' branch it belongs to.
+    ''' </summary>
+    Public Function insertar(ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Integer, ByVal codCliente As Long,
+                             ByVal codComprobante As Integer, ByVal numVenta As String, ByVal fechaVenta As Date, ByVal cotizacion1 As String, ByVal cotizacion2 As String,
+                             ByVal total_exenta As String, ByVal total_gravada As String, ByVal total_iva As String, ByVal total_descuento As String, ByVal porcendescuento As String,
+                             ByVal codvendedor As Integer, ByVal estado As Integer, ByVal tipoVenta As String, ByVal detalles As DataTable, ByVal detcobranza As DataTable,
+                             ByVal modalidad As String, ByVal codigo_ip As String, ByVal tipoprecio As Integer, ByVal direnvio As String, ByVal codigo_ip2 As String,
+                             ByVal codCompro As Integer, ByVal comisionprofesional As String, ByVal codClienteprofesional As Object, ByVal codruta As Object,
+                             ByVal numSucursal As String, ByVal promedioComision As String) As Long
+        Return insertar(codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, numVenta, fechaVenta, cotizacion1, cotizacion2, total_exenta,
+                        total_gravada, total_iva, total_descuento, porcendescuento, codvendedor, estado, tipoVenta, LineasVenta(detalles), detcobranza, modalidad, codigo_ip,
+                        tipoprecio, direnvio, codigo_ip2, codCompro, If(Val(comisionprofesional) = 0, "0", comisionprofesional), CStr(Val(codClienteprofesional & "")),
+                        CLng(Val(codruta & "")), 0, 0, 0, numSucursal, promedioComision, numSucursal, "", 0, "0", New DataTable, New DataTable, New DataTable,
+                        New DataTable, "0", "1", "", "0", "0", "0", "0")
+    End Function
+
+    ''' <summary>The wholesale screen's change of a sale: as its insertar, through the full Modificar.</summary>
+    Public Function Modificar(ByVal cod_venta As Long, ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Integer,
+                              ByVal codCliente As Long, ByVal codComprobante As Integer, ByVal numVenta As String, ByVal fechaVenta As Date, ByVal cotizacion1 As String,
+                              ByVal cotizacion2 As String, ByVal total_exenta As String, ByVal total_gravada As String, ByVal total_iva As String, ByVal total_descuento As String,
+                              ByVal porcendescuento As String, ByVal codvendedor As Integer, ByVal estado As Integer, ByVal tipoVenta As String, ByVal detalles As DataTable,
+                              ByVal detcobranza As DataTable, ByVal modalidad As String, ByVal codigo_ip As String, ByVal tipoprecio As Integer, ByVal direnvio As String,
+                              ByVal codigo_ip2 As String, ByVal codCompro As Integer, ByVal comisionprofesional As String, ByVal codClienteprofesional As Object,
+                              ByVal codruta As Object) As Boolean
+        Return Modificar(cod_venta, codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, numVenta, fechaVenta, cotizacion1, cotizacion2,
+                         total_exenta, total_gravada, total_iva, total_descuento, porcendescuento, codvendedor, estado, tipoVenta, LineasVenta(detalles), detcobranza,
+                         modalidad, codigo_ip, tipoprecio, direnvio, codigo_ip2, codCompro, If(Val(comisionprofesional) = 0, "0", comisionprofesional),
+                         CStr(Val(codClienteprofesional & "")), CLng(Val(codruta & "")), 0, 0, 0, 0, "0", "", "")
+    End Function
+
 End Class

@@ -78,7 +78,7 @@ Partial Public Class VentasMayorista
             TextBox12.DataBindings.Add(New Binding("Text", dsIvaPredeterminado, "Table.CODIVA"))
             ' Val reads the code that the binding just above put into TextBox12. An empty box
             ' gives 0.
-            dsDescripcionPredeterminado = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text), EmpCodigo)
+            dsDescripcionPredeterminado = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", dsDescripcionPredeterminado, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", dsDescripcionPredeterminado, "Table.COHEFICIENTE"))
             TxtMoneda22.DataBindings.Clear()

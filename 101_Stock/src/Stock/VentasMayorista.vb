@@ -21,8 +21,8 @@ Partial Public Class VentasMayorista
     ''' the imported namespaces of the same spelling. Inside this class the bare name binds to the
     ''' field, so SentVentas.X reaches the field and not the namespace.
     ''' </summary>
-    Private sentVentas As Ventas
-    Private sentPresupuesto As PresupuestoVenta
+    Private sentVentas As SentVentas.Ventas
+    Private sentPresupuesto As SentPresupuestoVenta.PresupuestoVenta
     Private sentIva As SentIva.Iva
     Private SentSaldoCliente As SaldoCliente
     Private sentautorizacion As Autorizacion
