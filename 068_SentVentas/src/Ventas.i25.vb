@@ -46,4 +46,9 @@ Partial Public Class Ventas
                                                    End Function)
     End Function
 
+    ''' <summary>A sale's lines with what was delivered of each (tipo 0; another tipo, a quote's), as the delivery screens read them (EntregaMercaderia.drDetalleRemision2), for the sale screens that check a sale's remission.</summary>
+    Public Function drDetalleRemision2(ByVal codigo_venta As Long, ByVal tipo As Long) As SqlClient.SqlDataReader
+        Return New sentEntregaMercaderia.EntregaMercaderia().drDetalleRemision2(codigo_venta, tipo)
+    End Function
+
 End Class

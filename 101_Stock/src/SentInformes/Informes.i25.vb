@@ -412,5 +412,27 @@ Partial Public Class Informes
         reporte.PrintToPrinter(1, False, 0, 0)
     End Sub
 
+    ''' <summary>The invoice of a sale of the tinting screens (TintometricoJalralia, Tintometriconofake) on continuous paper: the sale's invoice as impFacturaNuevoFormatoContinuo gives it.</summary>
+    Public Function impFacturaNuevoFormatoContinuoTINTO(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long,
+                                                        ByVal desSucursal As String, ByVal codVenta As Long, ByVal canDecimales As Integer,
+                                                        Optional ByVal cantidadLineas As Integer = 0) As DataSet
+        Return impFacturaNuevoFormatoContinuo(esquema, codEmpresa, desEmpresa, codSucursal, desSucursal, codVenta, canDecimales, cantidadLineas)
+    End Function
+
+    ''' <summary>The electronic invoice of a sale of the tinting screens (impFacturaTintoFE): ImpfacturaautoimpresorDE's layout, with the timbrado, its validity and the copy that the screens hand in.</summary>
+    Public Function ImpfacturaautoimpresorTintometricoDE(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long,
+                                                         ByVal desSucursal As String, ByVal codVenta As Long, ByVal canDecimales As Integer,
+                                                         ByVal timbrado As String, ByVal habilitacion As String, ByVal finVigencia As String, ByVal copia As String,
+                                                         Optional ByVal cantidadLineas As Integer = 0) As DataSet
+        Return ImpfacturaautoimpresorDE(esquema, codEmpresa, desEmpresa, codSucursal, desSucursal, codVenta, canDecimales, timbrado, habilitacion, finVigencia, copia)
+    End Function
+
+    ''' <summary>The ticket of a sale of the tinting screens (Tintometriconofake): ImprimirBoletaVenta's, under the name that screen calls.</summary>
+    Public Sub ImprimirBoletaVentaNuevo(ByVal impresora As String, ByVal codVenta As Long, ByVal codSucursal As Long, ByVal cobrador As String, ByVal canDecimales As Integer,
+                                        ByVal codEmpresa As Long, ByVal vuelto As String, ByVal puerto As String, ByVal nroTimbrado As String, ByVal fechaValidez As String,
+                                        ByVal ipMaquina As String, ByVal tipo As String)
+        ImprimirBoletaVenta(impresora, codVenta, codSucursal, cobrador, canDecimales, codEmpresa, vuelto, puerto, nroTimbrado, fechaValidez, ipMaquina, tipo)
+    End Sub
+
 End Class
 End Namespace

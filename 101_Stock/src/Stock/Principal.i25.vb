@@ -16,5 +16,18 @@ Partial Module Principal
         reporte.PrintToPrinter(1, False, 0, 0)
     End Sub
 
+    ''' <summary>The company's transaction type and presence indicator of its sales (VENTASCONFIG), which the tinting screens save with the sale.</summary>
+    Public ReadOnly Property CODTIPOTRANSACCION As String
+        Get
+            Return New Funcion.Funcion().Validar_Tabla("CODTIPOTRANSACCION", "VENTASCONFIG", "CODCONFIG", 1, EmpCodigo)
+        End Get
+    End Property
+
+    Public ReadOnly Property CODINDICADORPRESENCIA As String
+        Get
+            Return New Funcion.Funcion().Validar_Tabla("CODINDICADORPRESENCIA", "VENTASCONFIG", "CODCONFIG", 1, EmpCodigo)
+        End Get
+    End Property
+
 End Module
 End Namespace

@@ -333,7 +333,7 @@ Partial Public Class Tintometrico
             ultimaLinea = 0
         Next i
     End Sub
-    Private Sub DGStyle()
+    Friend Shared Sub DGStyle(ByVal dgDetalle As DataGrid)
         Dim tStyleComp As New DataGridTableStyle
 
         ' The style applies only while this name matches the TableName of the bound table.

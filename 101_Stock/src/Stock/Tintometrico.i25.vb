@@ -28,11 +28,16 @@ Partial Public Class Tintometrico
     End Sub
 
     Private Sub EstadoBotones(ByVal navegando As Boolean)
-        For Each boton As Button In {cmdNuevo, cmdModificar, cmdEliminar, cmdBuscar, cmdReporte, cmdPrimero, cmdAnterior, cmdSiguiente, cmdUltimo}
+        Botones(navegando, cmdGrabar, cmdCancelar, cmdNuevo, cmdModificar, cmdEliminar, cmdBuscar, cmdReporte, cmdPrimero, cmdAnterior, cmdSiguiente, cmdUltimo)
+    End Sub
+
+    ''' <summary>The two states of the tinting screens' buttons: the record commands on while browsing, Grabar and Cancelar while editing.</summary>
+    Friend Shared Sub Botones(ByVal navegando As Boolean, ByVal grabar As Button, ByVal cancelar As Button, ByVal ParamArray comandos() As Button)
+        For Each boton As Button In comandos
             boton.Enabled = navegando
         Next
-        cmdGrabar.Enabled = Not navegando
-        cmdCancelar.Enabled = Not navegando
+        grabar.Enabled = Not navegando
+        cancelar.Enabled = Not navegando
     End Sub
 
     ''' <summary>An empty order: its header, its line, its customer and preparer, and no lines.</summary>
@@ -92,46 +97,32 @@ Partial Public Class Tintometrico
 
     ''' <summary>The lines' table: what the grid shows and the codes of base, brand and size that the order saves.</summary>
     Private Sub MakeTable()
-        If detVentas.Columns.Count > 0 Then Exit Sub
-        detVentas.Columns.Add("Lin", GetType(Long))
+        If detVentas.Columns.Count = 0 Then ColumnasLinea(detVentas)
+    End Sub
+
+    ''' <summary>The lines' table of the tinting screens: what the grid shows (DGStyle) and the codes of base, brand and size that the order saves.</summary>
+    Friend Shared Sub ColumnasLinea(ByVal tabla As DataTable)
+        tabla.Columns.Add("Lin", GetType(Long))
         For Each nombre As String In {"Codigo", "Observacion", "Cantidad", "Base", "Medida", "Marca", "Monto", "Gravada"}
-            detVentas.Columns.Add(nombre, GetType(String))
+            tabla.Columns.Add(nombre, GetType(String))
         Next
         For Each nombre As String In {"CodBase", "CodMedida", "CodMarca"}
-            detVentas.Columns.Add(nombre, GetType(Integer))
+            tabla.Columns.Add(nombre, GetType(Integer))
         Next
     End Sub
 
     ''' <summary>
-    ''' The line in the line's boxes goes into the table: a new row (estado 0, or when no line is
-    ''' being changed) or the row of the line being changed (Linea).
+    ''' The line in the line's boxes goes into the table: the row of the line being changed (Linea,
+    ''' loaded by CargarLinea), else a new row. Every caller hands estado 0.
     ''' </summary>
     Private Sub MakeDataSet(ByVal estado As Integer)
         MakeTable()
         If myDataSet.Tables.Contains("detVentas") = False Then myDataSet.Tables.Add(detVentas)
-        Dim fila As DataRow
-        If estado = 0 OrElse EstadoDetalle = 0 OrElse Linea < 1 OrElse Linea > detVentas.Rows.Count Then
-            fila = detVentas.NewRow
-            fila("Lin") = detVentas.Rows.Count + 1
-            detVentas.Rows.Add(fila)
-        Else
-            fila = detVentas.Rows(Linea - 1)
-        End If
-        fila("Codigo") = TextBox7.Text.Trim
-        fila("Observacion") = TextBox8.Text.Trim
-        fila("Cantidad") = TxtMoneda4.Text
-        fila("Base") = TextBox10.Text
-        fila("Medida") = TextBox11.Text
-        fila("Marca") = TextBox12.Text
-        fila("Monto") = TxtMoneda3.Text
-        fila("Gravada") = TxtMoneda6.Text
-        fila("CodBase") = Val(TextBox10.Tag)
-        fila("CodMedida") = Val(TextBox11.Tag)
-        fila("CodMarca") = Val(TextBox12.Tag)
+        LineaAFila(Me, FilaDeLinea(detVentas, EstadoDetalle = 0, Linea))
     End Sub
 
     Private Sub MakeDataStyle()
-        DGStyle()
+        DGStyle(dgDetalle)
     End Sub
 
     ''' <summary>The next line: its boxes empty and the colour's code to type.</summary>
@@ -145,20 +136,47 @@ Partial Public Class Tintometrico
     Private Sub CargarLinea()
         If Linea < 1 OrElse Linea > detVentas.Rows.Count Then Exit Sub
         Dim fila As DataRow = detVentas.Rows(Linea - 1)
-        TextBox7.Text = fila("Codigo").ToString
-        TextBox8.Text = fila("Observacion").ToString
-        TxtMoneda4.Text = fila("Cantidad").ToString
-        TextBox10.Text = fila("Base").ToString
-        TextBox11.Text = fila("Medida").ToString
-        TextBox12.Text = fila("Marca").ToString
-        TxtMoneda3.Text = fila("Monto").ToString
-        TxtMoneda6.Text = fila("Gravada").ToString
-        If detVentas.Columns.Contains("CodBase") Then
-            TextBox10.Tag = fila("CodBase")
-            TextBox11.Tag = fila("CodMedida")
-            TextBox12.Tag = fila("CodMarca")
-        End If
+        FilaALinea(Me, fila)
         EstadoDetalle = 1
+    End Sub
+
+    ''' <summary>The line's boxes of the tinting screens (by name) and the column of the lines' table that each holds; the codes of base, size and brand are the Tags of their boxes.</summary>
+    Private Shared ReadOnly CajasLinea As String(,) = {{"Codigo", "TextBox7"}, {"Observacion", "TextBox8"}, {"Cantidad", "TxtMoneda4"}, {"Base", "TextBox10"},
+                                                       {"Medida", "TextBox11"}, {"Marca", "TextBox12"}, {"Monto", "TxtMoneda3"}, {"Gravada", "TxtMoneda6"},
+                                                       {"CodBase", "TextBox10"}, {"CodMedida", "TextBox11"}, {"CodMarca", "TextBox12"}}
+
+    ''' <summary>The line in the screen's line boxes into the row.</summary>
+    Friend Shared Sub LineaAFila(ByVal pantalla As Control, ByVal fila As DataRow)
+        For i As Integer = 0 To CajasLinea.GetUpperBound(0)
+            Dim caja As Control = pantalla.Controls.Find(CajasLinea(i, 1), True)(0)
+            fila(CajasLinea(i, 0)) = If(i < 8, CObj(caja.Text.Trim), CObj(Val(caja.Tag & "")))
+        Next
+    End Sub
+
+    ''' <summary>The row back in the screen's line boxes.</summary>
+    Friend Shared Sub FilaALinea(ByVal pantalla As Control, ByVal fila As DataRow)
+        For i As Integer = 0 To CajasLinea.GetUpperBound(0)
+            Dim caja As Control = pantalla.Controls.Find(CajasLinea(i, 1), True)(0)
+            If i < 8 Then caja.Text = fila(CajasLinea(i, 0)).ToString Else caja.Tag = fila(CajasLinea(i, 0))
+        Next
+    End Sub
+
+    ''' <summary>The row of the line being changed (linea, from 1), or a new row numbered after the others when the line is new or out of the table.</summary>
+    Friend Shared Function FilaDeLinea(ByVal tabla As DataTable, ByVal nueva As Boolean, ByVal linea As Integer) As DataRow
+        If Not nueva AndAlso linea >= 1 AndAlso linea <= tabla.Rows.Count Then Return tabla.Rows(linea - 1)
+        Dim fila As DataRow = tabla.NewRow
+        fila("Lin") = tabla.Rows.Count + 1
+        tabla.Rows.Add(fila)
+        Return fila
+    End Function
+
+    ''' <summary>The screen's boxes of those names emptied (an option unchecked).</summary>
+    Friend Shared Sub Vaciar(ByVal pantalla As Control, ByVal ParamArray nombres() As String)
+        For Each nombre As String In nombres
+            For Each caja As Control In pantalla.Controls.Find(nombre, True)
+                If TypeOf caja Is RadioButton Then DirectCast(caja, RadioButton).Checked = False Else caja.Text = ""
+            Next
+        Next
     End Sub
 
 End Class

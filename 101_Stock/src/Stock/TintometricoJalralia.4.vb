@@ -242,7 +242,7 @@ Partial Public Class TintometricoJalralia
         If TextBox13.Text <> "" And Me.cmdGrabar.Enabled = True Then
 
             Label28.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox13.Text, EmpCodigo)
-            TextBox14.Text = sentFuncion.recuperarTimbrado(CStr(SucCodigo), CStr(TextBox13.Tag), IpMaquina, EmpCodigo)
+            TextBox14.Text = sentVentas.recuperarTimbrado(CStr(SucCodigo), CStr(TextBox13.Tag), IpMaquina, EmpCodigo)
 
             If TextBox14.Text = 0 Or TextBox14.Text = "" Then
                 Mensaje("Este comprobante no tiene asignado un nro de Timbrado, por favor verifique")

@@ -201,7 +201,7 @@ Partial Public Class Tintometriconofake
 
     Private Sub Imprimir_Ticket(ByVal Direccion As String, ByVal EmpCodigo As Int64, ByVal SucCodigo As Int64, ByVal EmpDescripcion As String, ByVal codtinto As String, ByVal numcliente As String, ByVal descliente As String, ByVal numpreparador As String, ByVal despreparador As String)
 
-        Dim timbrado As String = sentFuncion.recuperarTimbrado(SucCodigo, TextBox13.Tag, Principal.IpMaquina, EmpCodigo)
+        Dim timbrado As String = sentVentas.recuperarTimbrado(SucCodigo, TextBox13.Tag, Principal.IpMaquina, EmpCodigo)
         ' Both lookups end the filter text with a column name and pass that column's value as the
         ' next argument.
         Dim vencimiento As String = Principal.funcion.Descripcion_Tabla("CONVERT(VARCHAR(10),VALIDEZ,103)", "DETPC", " IP = " + Principal.IpMaquina + " AND CODSUCURSAL = " & SucCodigo & " and CODCOMPROBANTE", TextBox13.Tag, EmpCodigo)

@@ -90,7 +90,7 @@ Partial Public Class Tintometriconofake
         _frmCliente.TextBox4.Focus()
         _frmCliente.ShowDialog()
         Dim e2 As System.EventArgs
-        If _frmCliente.DialogResult = Windows.Forms.DialogResult.OK Then
+        If _frmCliente.DialogResult = System.Windows.Forms.DialogResult.OK Then
 
             TextBox4.Text = ""
             TextBox4.Text = _frmCliente.TextBox2.Text
@@ -217,7 +217,7 @@ Partial Public Class Tintometriconofake
         _frmMensaje = New frmMensaje
         _frmMensaje.lblMensaje.Text = "Esta factura sera credito?"
         _frmMensaje.ShowDialog()
-        If _frmMensaje.DialogResult = Windows.Forms.DialogResult.Yes Then
+        If _frmMensaje.DialogResult = System.Windows.Forms.DialogResult.Yes Then
             RadioButton2.Checked = True
             If bloqueado = 1 Then
                 MsgBox("Este cliente no puede facturar credito", MsgBoxStyle.Information, "Cliente bloqueado")

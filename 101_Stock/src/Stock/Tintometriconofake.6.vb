@@ -65,7 +65,7 @@ Partial Public Class Tintometriconofake
         Mensaje(sentFuncion.validacion_codigo_tabla_dependiente(cmdGrabar, TextBox13, Label28, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", EmpCodigo))
         If TextBox13.Text <> "" And cmdGrabar.Enabled = True Then
             Label28.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox13.Text, EmpCodigo)
-            TextBox14.Text = sentFuncion.recuperarTimbrado(SucCodigo, TextBox13.Tag, IpMaquina, EmpCodigo)
+            TextBox14.Text = sentVentas.recuperarTimbrado(SucCodigo, TextBox13.Tag, IpMaquina, EmpCodigo)
             If TextBox14.Text = 0 Or TextBox14.Text = "" Then
                 Mensaje("Este comprobante no tiene asignado un nro de Timbrado, por favor verifique")
                 TextBox13.Text = ""

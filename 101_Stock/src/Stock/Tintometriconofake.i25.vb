@@ -1,0 +1,116 @@
+Namespace Stock
+''' <summary>
+''' What the tinting screen that invoices the order calls and no file holds, written from its callers
+''' as Tintometrico's (the same boxes): its data classes and tables, the buttons of browse and edit
+''' mode, the clearing of the order, its colour and its line, the list of invoiced orders that the
+''' navigation walks, and a line (with its product) added or changed in the lines' table.
+''' </summary>
+Partial Public Class Tintometriconofake
+
+    ''' <summary>The screen's data classes and tables (as its copy TintometricoJalralia makes them), the lines' table with the product of each line.</summary>
+    Public Sub New()
+        SentTintometrico = New Global.SentTintometrico.SentTintometrico()
+        sentVentas = New Global.SentVentas.Ventas()
+        SentSaldoCliente = New Global.SentSaldoCliente.SaldoCliente()
+        CargarDatos = True
+        sentFuncion = New Funcion.Funcion()
+        detVentas = New DataTable("detVentas")
+        Tintometrico.ColumnasLinea(detVentas)
+        detVentas.Columns.Add("CodProducto", GetType(Long))
+        detVentas.Columns.Add("CodigoBarra", GetType(String))
+        detVentas.Columns.Add("DesProducto", GetType(String))
+        myDataSet = New DataSet("myDataSet")
+        dtDescripcion = New DataTable
+        detPrecio = New DataTable
+        sentdetpc = New SentRangoComprobanteDetalle.SentRangoComprobanteDetalle()
+        dsRecorrer = New DataSet
+        dsMoverVentas = New DataSet
+        estadotxt = New TextBox
+        activotxt = New TextBox
+        txtprecio = New TextBox
+        dsIva2 = New DataSet
+        TablaIva = New DataTable
+        detCobranza = New DataTable("detCobranza")
+        AccesoVentas = New AccesoVentas()
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>Browse mode: the record commands on, Grabar and Cancelar off.</summary>
+    Public Sub HabilitarBotones()
+        EstadoBotones(True)
+    End Sub
+
+    ''' <summary>Edit mode: only Grabar and Cancelar.</summary>
+    Public Sub DeshabilitarBotones()
+        EstadoBotones(False)
+    End Sub
+
+    Private Sub EstadoBotones(ByVal navegando As Boolean)
+        Tintometrico.Botones(navegando, cmdGrabar, cmdCancelar, cmdNuevo, cmdModificar, cmdEliminar, cmdBuscar, cmdReporte, cmdPrimero, cmdAnterior, cmdSiguiente, cmdUltimo)
+    End Sub
+
+    ''' <summary>An empty order: its colour, its line, its sale, customer and preparer, and no lines.</summary>
+    Public Sub Limpiar()
+        LimpiarDatabinds()
+        Limpiar_cabecera()
+        Limpiar_detalle()
+        Tintometrico.Vaciar(Me, "TextBox2", "TextBox4", "TextBox6", "TextBox22", "TextBox100", "Label11", "Label14", "Label38", "TxtMoneda2", "TxtMoneda7")
+        For Each caja As TextBox In {TextBox2, TextBox4, TextBox6, TextBox100}
+            caja.Tag = 0
+        Next
+        total = 0
+        detVentas.Rows.Clear()
+        dgDetalle.TableStyles.Clear()
+        dgDetalle.DataSource = Nothing
+    End Sub
+
+    ''' <summary>The colour's boxes: its code, remark, price and quantity, and its base and size.</summary>
+    Private Sub Limpiar_cabecera()
+        Tintometrico.Vaciar(Me, "TextBox1", "TextBox3", "TxtMoneda1", "TxtMoneda5", "rbBase1", "rbBase2", "rbBase3", "rbBase4", "rbBase5", "rbBase6", "rbBase7", "rbMedida13", "rbMedida14", "rbMedida15")
+    End Sub
+
+    ''' <summary>The boxes of the line being added or changed, its product too.</summary>
+    Private Sub Limpiar_detalle()
+        Tintometrico.Vaciar(Me, "TextBox7", "TextBox8", "TextBox10", "TextBox11", "TextBox12", "TextBox19", "Label37", "TxtMoneda3", "TxtMoneda4", "TxtMoneda6")
+        For Each caja As TextBox In {TextBox10, TextBox11, TextBox12, TextBox19}
+            caja.Tag = 0
+        Next
+        EstadoDetalle = 0
+    End Sub
+
+    ''' <summary>A new price for the colour: its price and quantity boxes empty.</summary>
+    Private Sub LimpiarDetPrecio()
+        Tintometrico.Vaciar(Me, "TxtMoneda1", "TxtMoneda5")
+    End Sub
+
+    ''' <summary>The company's invoiced orders (dtCodigo), read again when CargarDatos asks it.</summary>
+    Public Sub VerificarDatos()
+        If CargarDatos OrElse dtCodigo Is Nothing Then
+            dtCodigo = SentTintometrico.DsRecorrerCodigoInmo(EmpCodigo)
+            CargarDatos = False
+        End If
+    End Sub
+
+    ''' <summary>The line in the line's boxes, with its product, into the table: the row of the line being changed (CargarLinea), else a new row. Every caller hands estado 0.</summary>
+    Private Sub MakeDataSet(ByVal estado As Integer)
+        If myDataSet.Tables.Contains("detVentas") = False Then myDataSet.Tables.Add(detVentas)
+        Dim fila As DataRow = Tintometrico.FilaDeLinea(detVentas, EstadoDetalle = 0, Linea)
+        Tintometrico.LineaAFila(Me, fila)
+        fila("CodProducto") = Val(TextBox19.Tag & "")
+        fila("CodigoBarra") = TextBox19.Text.Trim
+        fila("DesProducto") = Label37.Text
+    End Sub
+
+    Private Sub MakeDataStyle()
+        DGStyle()
+    End Sub
+
+    ''' <summary>The next line: its boxes empty and the colour's code to type.</summary>
+    Private Sub agregarNuevoDetalle()
+        Limpiar_detalle()
+        txtFocus.Text = "linea"
+        TextBox1.Focus()
+    End Sub
+
+End Class
+End Namespace
