@@ -15,10 +15,7 @@ Partial Public Class Tintometriconofake
         CargarDatos = True
         sentFuncion = New Funcion.Funcion()
         detVentas = New DataTable("detVentas")
-        Tintometrico.ColumnasLinea(detVentas)
-        detVentas.Columns.Add("CodProducto", GetType(Long))
-        detVentas.Columns.Add("CodigoBarra", GetType(String))
-        detVentas.Columns.Add("DesProducto", GetType(String))
+        ColumnasConProducto(detVentas)
         myDataSet = New DataSet("myDataSet")
         dtDescripcion = New DataTable
         detPrecio = New DataTable
@@ -54,14 +51,19 @@ Partial Public Class Tintometriconofake
         LimpiarDatabinds()
         Limpiar_cabecera()
         Limpiar_detalle()
-        Tintometrico.Vaciar(Me, "TextBox2", "TextBox4", "TextBox6", "TextBox22", "TextBox100", "Label11", "Label14", "Label38", "TxtMoneda2", "TxtMoneda7")
-        For Each caja As TextBox In {TextBox2, TextBox4, TextBox6, TextBox100}
-            caja.Tag = 0
-        Next
+        VaciarOrden(Me, detVentas, dgDetalle)
         total = 0
-        detVentas.Rows.Clear()
-        dgDetalle.TableStyles.Clear()
-        dgDetalle.DataSource = Nothing
+    End Sub
+
+    ''' <summary>The order's sale, customer, preparer, number and totals emptied on the screen (TintometricoJalralia's too), and no lines.</summary>
+    Friend Shared Sub VaciarOrden(ByVal pantalla As Control, ByVal lineas As DataTable, ByVal grilla As DataGrid)
+        Tintometrico.Vaciar(pantalla, "TextBox2", "TextBox4", "TextBox6", "TextBox22", "TextBox100", "Label11", "Label14", "Label38", "TxtMoneda2", "TxtMoneda7")
+        For Each nombre As String In {"TextBox2", "TextBox4", "TextBox6", "TextBox100"}
+            pantalla.Controls.Find(nombre, True)(0).Tag = 0
+        Next
+        lineas.Rows.Clear()
+        grilla.TableStyles.Clear()
+        grilla.DataSource = Nothing
     End Sub
 
     ''' <summary>The colour's boxes: its code, remark, price and quantity, and its base and size.</summary>
@@ -71,12 +73,15 @@ Partial Public Class Tintometriconofake
 
     ''' <summary>The boxes of the line being added or changed, its product too.</summary>
     Private Sub Limpiar_detalle()
-        Tintometrico.Vaciar(Me, "TextBox7", "TextBox8", "TextBox10", "TextBox11", "TextBox12", "TextBox19", "Label37", "TxtMoneda3", "TxtMoneda4", "TxtMoneda6")
+        Tintometrico.Vaciar(Me, CajasDetalle)
         For Each caja As TextBox In {TextBox10, TextBox11, TextBox12, TextBox19}
             caja.Tag = 0
         Next
         EstadoDetalle = 0
     End Sub
+
+    ''' <summary>The boxes of the line of the tinting screens that invoice the order, with its product.</summary>
+    Friend Shared ReadOnly CajasDetalle As String() = {"TextBox7", "TextBox8", "TextBox10", "TextBox11", "TextBox12", "TextBox19", "Label37", "TxtMoneda3", "TxtMoneda4", "TxtMoneda6"}
 
     ''' <summary>A new price for the colour: its price and quantity boxes empty.</summary>
     Private Sub LimpiarDetPrecio()
@@ -94,11 +99,25 @@ Partial Public Class Tintometriconofake
     ''' <summary>The line in the line's boxes, with its product, into the table: the row of the line being changed (CargarLinea), else a new row. Every caller hands estado 0.</summary>
     Private Sub MakeDataSet(ByVal estado As Integer)
         If myDataSet.Tables.Contains("detVentas") = False Then myDataSet.Tables.Add(detVentas)
-        Dim fila As DataRow = Tintometrico.FilaDeLinea(detVentas, EstadoDetalle = 0, Linea)
-        Tintometrico.LineaAFila(Me, fila)
-        fila("CodProducto") = Val(TextBox19.Tag & "")
-        fila("CodigoBarra") = TextBox19.Text.Trim
-        fila("DesProducto") = Label37.Text
+        LineaConProducto(Me, detVentas, EstadoDetalle = 0, Linea)
+    End Sub
+
+    ''' <summary>The lines' table of the tinting screens that invoice the order: Tintometrico's, with each line's product.</summary>
+    Friend Shared Sub ColumnasConProducto(ByVal tabla As DataTable)
+        Tintometrico.ColumnasLinea(tabla)
+        tabla.Columns.Add("CodProducto", GetType(Long))
+        tabla.Columns.Add("CodigoBarra", GetType(String))
+        tabla.Columns.Add("DesProducto", GetType(String))
+    End Sub
+
+    ''' <summary>The line in the screen's line boxes and its product (TextBox19, Label37) into the row of the line being changed, or a new row.</summary>
+    Friend Shared Sub LineaConProducto(ByVal pantalla As Control, ByVal tabla As DataTable, ByVal nueva As Boolean, ByVal linea As Integer)
+        Dim fila As DataRow = Tintometrico.FilaDeLinea(tabla, nueva, linea)
+        Tintometrico.LineaAFila(pantalla, fila)
+        Dim producto As Control = pantalla.Controls.Find("TextBox19", True)(0)
+        fila("CodProducto") = Val(producto.Tag & "")
+        fila("CodigoBarra") = producto.Text.Trim
+        fila("DesProducto") = pantalla.Controls.Find("Label37", True)(0).Text
     End Sub
 
     Private Sub MakeDataStyle()
