@@ -7,14 +7,19 @@ Partial Public Class Informes
     ''' number, date, supplier and currency (Campo1-5) and its amount (Numero1); Detalle the invoice
     ''' it pays: number and date (Campo1-2) and total (Numero1).
     ''' </summary>
-    Public Function InfOrdenPago(ByVal codCompra As Long) As DataSet
+    Public Function InfOrdenPago(ByVal codCompra As Double) As DataSet
         Dim cabecera As String = "SELECT @EMPRESADES AS Campo1, CONVERT(VARCHAR(18), OP.NROORDEN) AS Campo2, CONVERT(VARCHAR(10), OP.FECORDEN, 103) AS Campo3, " &
               "RTRIM(RTRIM(P.APELLIDO) + ' ' + RTRIM(P.NOMBRE)) AS Campo4, RTRIM(ISNULL(M.DESMONEDA, '')) AS Campo5, OP.IMPORTE AS Numero1 " &
               "FROM ORDENPAGO OP INNER JOIN PROVEEDOR P ON P.CODPROVEEDOR = OP.CODPROVEEDOR LEFT JOIN MONEDA M ON M.CODMONEDA = OP.CODMONEDA " &
               "WHERE OP.CODCOMPRA = @CODIGO AND OP.CODEMPRESA = @EMPRESA"
         Dim detalle As String = "SELECT RTRIM(C.NUMCOMPRA) AS Campo1, CONVERT(VARCHAR(10), C.FECHACOMPRA, 103) AS Campo2, C.TOTALCOMPRA AS Numero1 " &
               "FROM COMPRAS C WHERE C.CODCOMPRA = @CODIGO"
-        Return Comprobante("", cabecera, detalle, empCodigo, empDescripcion, "", codCompra, 0)
+        Return Comprobante("", cabecera, detalle, empCodigo, empDescripcion, "", CLng(codCompra), 0)
+    End Function
+
+    ''' <summary>The same payment order, of the purchase that condiciones picks (" AND O.CODCOMPRA = n ", as the purchase screens' copies hand it).</summary>
+    Public Function InfOrdenPago(ByVal condiciones As String) As DataSet
+        Return InfOrdenPago(Val(Escalar("SELECT TOP 1 O.CODCOMPRA FROM ORDENPAGO O WHERE O.CODEMPRESA = @CODIGO " & condiciones, empCodigo)))
     End Function
 
     ''' <summary>

@@ -494,9 +494,10 @@ namespace Stock
 
         private void ImprimirOrdenPago()
         {
+            string sCondicion = " AND O.CODCOMPRA = " + Conversions.ToString(Conversion.Val(TextBox1.Text.Trim())) + " ";
             Principal.Ver = new VerInformes();
             Principal.reporte = new infOrdenPago();
-            NewLateBinding.LateCall(Principal.reporte, null, "SetDataSource", new object[] { Principal.informe.InfOrdenPago((long)Conversion.Val(TextBox1.Text.Trim())) }, null, null, null, true);
+            NewLateBinding.LateCall(Principal.reporte, null, "SetDataSource", new object[] { Principal.informe.InfOrdenPago(sCondicion) }, null, null, null, true);
             Principal.Ver.MyCrystalReportViewer1.DisplayGroupTree = false;
             Principal.Ver.MyCrystalReportViewer1.ReportSource = RuntimeHelpers.GetObjectValue(Principal.reporte);
             Principal.Ver.WindowState = FormWindowState.Maximized;
