@@ -1,24 +1,8 @@
 ''' <summary>
 ''' The sale as VentasSalon and VentasSalonMayoristas hand it in: its change in the order sales' form
-''' with the sale's code first, and its save without the payment's tables.
+''' with the sale's code first (its save without the payment's tables is Ventas.i28b's Insertar, whose payment arguments are optional).
 ''' </summary>
 Partial Public Class Ventas
-
-    ''' <summary>The counter screens' Insertar without the payment, change, register and ticket (VentasSalonMayoristas' 37 arguments).</summary>
-    Public Function Insertar(ByVal codSucursalPertenece As String, ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Integer,
-                             ByVal numSucursal As String, ByVal codCliente As Long, ByVal codComprobante As Integer, ByVal numVenta As String, ByVal numVentaTimbrado As String,
-                             ByVal fechaVenta As Date, ByVal cotizacion1 As String, ByVal cotizacion2 As String, ByVal total_exenta As String, ByVal total_gravada As String,
-                             ByVal total_iva As String, ByVal total_descuento As String, ByVal porcendescuento As String, ByVal codvendedor As Integer, ByVal estado As Integer,
-                             ByVal tipoVenta As String, ByVal detalles As DataTable, ByVal detcobranza As DataTable, ByVal modalidad As String, ByVal direnvio As String,
-                             ByVal codigo_ip As String, ByVal dtPresupuestoVenta As DataTable, ByVal dtEnvase As DataTable, ByVal tipoprecio As Integer, ByVal puntoExpedicion As String,
-                             ByVal codSucursalTimbrado As String, ByVal IVA_VENTAS As String, ByVal IRE_VENTAS As String, ByVal IRP_RSP_VENTAS As String, ByVal NOIMPUTA_VENTAS As String,
-                             ByVal imprimeCI As Object, ByRef mensaje As String) As Long
-        Return Insertar(codSucursalPertenece, codMoneda, codUsuario, codEmpresa, codSucursal, numSucursal, codCliente, codComprobante, numVenta, numVentaTimbrado, fechaVenta,
-                        cotizacion1, cotizacion2, total_exenta, total_gravada, total_iva, total_descuento, porcendescuento, codvendedor, estado, tipoVenta, detalles, detcobranza,
-                        modalidad, direnvio, codigo_ip, dtPresupuestoVenta, dtEnvase, tipoprecio, puntoExpedicion, codSucursalTimbrado, IVA_VENTAS, IRE_VENTAS, IRP_RSP_VENTAS,
-                        NOIMPUTA_VENTAS, imprimeCI, mensaje, Nothing, Nothing, Nothing, Nothing, Nothing, "0", "0", "0", "0", "0", Nothing)
-    End Function
-
 
     Public Function Modificar(ByVal cod_venta As Long, ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Integer,
                               ByVal numSucursal As String, ByVal codCliente As Long, ByVal codComprobante As Integer, ByVal numVenta As String, ByVal numVentaTimbrado As String,

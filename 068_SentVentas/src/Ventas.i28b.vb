@@ -21,9 +21,10 @@ Partial Public Class Ventas
                              ByVal tipoVenta As String, ByVal detalles As DataTable, ByVal detcobranza As DataTable, ByVal modalidad As String, ByVal direnvio As String,
                              ByVal codigo_ip As String, ByVal dtPresupuestoVenta As DataTable, ByVal dtEnvase As DataTable, ByVal tipoprecio As Integer, ByVal puntoExpedicion As String,
                              ByVal codSucursalTimbrado As String, ByVal IVA_VENTAS As String, ByVal IRE_VENTAS As String, ByVal IRP_RSP_VENTAS As String, ByVal NOIMPUTA_VENTAS As String,
-                             ByVal imprimeCI As Object, ByRef mensaje As String, ByVal dtFormaCobro As DataTable, ByVal dtTarjeta As DataTable, ByVal dtCheque As DataTable,
-                             ByVal dtNotaCredito As DataTable, ByVal dtRetencion As DataTable, ByVal vuelto As String, ByVal numCaja As String, ByVal numSucursalCaja As String,
-                             ByVal codTicket As String, ByVal codTransferencia As String, ByVal dtTDJRegalo As DataTable) As Long
+                             ByVal imprimeCI As Object, ByRef mensaje As String, Optional ByVal dtFormaCobro As DataTable = Nothing, Optional ByVal dtTarjeta As DataTable = Nothing,
+                             Optional ByVal dtCheque As DataTable = Nothing, Optional ByVal dtNotaCredito As DataTable = Nothing, Optional ByVal dtRetencion As DataTable = Nothing,
+                             Optional ByVal vuelto As String = "0", Optional ByVal numCaja As String = "0", Optional ByVal numSucursalCaja As String = "0",
+                             Optional ByVal codTicket As String = "0", Optional ByVal codTransferencia As String = "0", Optional ByVal dtTDJRegalo As DataTable = Nothing) As Long
         Dim formaCobro As DataTable = If(dtFormaCobro, New DataTable)
         Dim cheques As DataTable = If(dtCheque, New DataTable)
         Dim codVenta As Long = insertar(codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, numVentaTimbrado, fechaVenta, cotizacion1, cotizacion2,
