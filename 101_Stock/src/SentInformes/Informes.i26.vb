@@ -1388,13 +1388,286 @@ Partial Public Class Informes
             "RTRIM(V.NUMVENTA) AS NUMVENTA, V.FECHAVENTA AS FECHAORDEN, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, " & EnMoneda("ISNULL(V.TOTALVENTA, 0)", "V") & " AS TOTAL " &
             "FROM VENTAS V INNER JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
             "LEFT JOIN VENDEDOR VN ON VN.CODVENDEDOR = V.CODVENDEDOR WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 1 " & condiciones1 & condiciones2 & condicionesCliente
-        Return LlenarInforme("ComprasRealizadas", If(resumen = 1, "SELECT NUMCLIENTE, CLIENTE, COUNT(*) AS COMPRAS, SUM(TOTAL) AS TOTAL FROM (" & ventas &
+        Return DeLaEmpresa(codEmpresa, desEmpresa).LlenarInforme("ComprasRealizadas", If(resumen = 1, "SELECT NUMCLIENTE, CLIENTE, COUNT(*) AS COMPRAS, SUM(TOTAL) AS TOTAL FROM (" & ventas &
             ") X GROUP BY NUMCLIENTE, CLIENTE ORDER BY NUMCLIENTE", ventas & " ORDER BY NUMCLIENTE, FECHAORDEN"),
             ConMoneda(moneda, cotizacion, decimales, "MONEDA", desMoneda, "EMPRESACONVENIO", desEmpresaConvenio, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta,
                       "RESEMPRESA", resEmpresa, "RESTITULO", resTitulo, "RESUMEN", resumen))
     End Function
 
 #End Region
+
+#Region " Documentos pendientes (the customers' open invoice instalments and promissory notes) "
+
+    ''' <summary>
+    ''' Documentos Pendientes: the instalments with a balance of the customers' credit sales (FC of V,
+    ''' condiciones1) and of their promissory notes (PC of P, condiciones2), with the customer (CL, its
+    ''' branch S and seller VN: the sale's, else the customer's; condicionesCliente), the document's kind
+    ''' (TC) and currency (M), in the report's currency; fecha1 and fecha2 are the date each kind is
+    ''' listed by (tipoFecha names it), and the customer's credit limit is turned from its currency.
+    ''' With resumen 1 a row a customer.
+    ''' </summary>
+    Public Function InfDocumentosPendientes(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal desEmpresaConvenio As String,
+                                            ByVal clienteDesde As String, ByVal clienteHasta As String, ByVal comprobanteDesde As String, ByVal comprobanteHasta As String,
+                                            ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal monedaDesde As String, ByVal monedaHasta As String,
+                                            ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal vendedorDesde As String, ByVal vendedorHasta As String,
+                                            ByVal desVendedorDesde As String, ByVal desVendedorHasta As String, ByVal desComprobanteDesde As String, ByVal desComprobanteHasta As String,
+                                            ByVal desMonedaDesde As String, ByVal desMonedaHasta As String, ByVal moneda As Object, ByVal monedaLimite As Long,
+                                            ByVal numMoneda As String, ByVal desMoneda As String, ByVal cotizacion As String, ByVal cotizacionLimite As String,
+                                            ByVal decimales As Integer, ByVal condiciones1 As String, ByVal condiciones2 As String, ByVal condicionesCliente As String,
+                                            ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal tipoFecha As String, ByVal fecha1 As String,
+                                            ByVal fecha2 As String, ByVal unaHoja As Integer, ByVal numMonedaReporte As String, ByVal tituloDireccion As Integer,
+                                            ByVal resumen As Integer) As DataSet
+        Dim cliente As String = "RTRIM(CL.NUMCLIENTE) AS NUMCLIENTE, LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, " &
+            "ISNULL(RTRIM(CL.DIRECCION), '') AS DIRECCION, ISNULL(RTRIM(CL.TELEFONO), '') AS TELEFONO, ISNULL(RTRIM(VN.DESVENDEDOR), '') AS VENDEDOR, " &
+            "ROUND(CASE WHEN @MONEDA = @MONEDALIMITE THEN ISNULL(CL.LIMCREDITO, 0) ELSE ISNULL(CL.LIMCREDITO, 0) * @COTIZACIONLIMITE / @COTIZACION END, @DECIMALES) AS LIMITECREDITO, " &
+            "RTRIM(TC.DESCOMPROBANTE) AS COMPROBANTE, RTRIM(M.DESMONEDA) AS MONEDADOCUMENTO, "
+        Dim documentos As String = "SELECT " & cliente & "RTRIM(V.NUMVENTA) AS NUMERO, FC.CODNUMEROCUOTA AS CUOTA, " & fecha1 & " AS FECHAORDEN, " &
+            "CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAEMISION, CONVERT(VARCHAR(10), FC.FECHAVCTO, 103) AS FECHAVENCIMIENTO, " &
+            EnMoneda("ISNULL(FC.IMPORTECUOTA, 0)", "V") & " AS IMPORTE, " & EnMoneda("FC.SALDOCUOTA", "V") & " AS SALDO " &
+            "FROM FACTURACOBRAR FC INNER JOIN VENTAS V ON V.CODVENTA = FC.CODVENTA INNER JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE " &
+            "INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE INNER JOIN MONEDA M ON M.CODMONEDA = V.CODMONEDA " &
+            "LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN VENDEDOR VN ON VN.CODVENDEDOR = ISNULL(V.CODVENDEDOR, CL.CODVENDEDOR) " &
+            "WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) <> 5 AND ISNULL(FC.SALDOCUOTA, 0) > 0 " & condiciones1 & condicionesCliente & " UNION ALL " &
+            "SELECT " & cliente & "RTRIM(P.NUMPAGARE), PC.NUMEROCUOTA, " & fecha2 & ", CONVERT(VARCHAR(10), P.FECHAEMISION, 103), CONVERT(VARCHAR(10), PC.FECVENCIMIENTO, 103), " &
+            EnMoneda("ISNULL(PC.IMPORTE, 0)", "P") & ", " & EnMoneda("PC.SALDO", "P") & " " &
+            "FROM PAGARECUOTAS PC INNER JOIN PAGARE P ON P.CODPAGARE = PC.CODPAGARE INNER JOIN CLIENTES CL ON CL.CODCLIENTE = P.CODCLIENTE " &
+            "INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = P.CODCOMPROBANTE INNER JOIN MONEDA M ON M.CODMONEDA = P.CODMONEDA " &
+            "LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = CL.CODSUCURSAL LEFT JOIN VENDEDOR VN ON VN.CODVENDEDOR = CL.CODVENDEDOR " &
+            "WHERE P.CODEMPRESA = @EMPRESA AND ISNULL(PC.SALDO, 0) > 0 " & condiciones2 & condicionesCliente
+        Return DeLaEmpresa(codEmpresa, desEmpresa).LlenarInforme("DocumentosPendientes", If(resumen = 1, "SELECT NUMCLIENTE, CLIENTE, DIRECCION, TELEFONO, VENDEDOR, LIMITECREDITO, COUNT(*) AS DOCUMENTOS, " &
+            "SUM(IMPORTE) AS IMPORTE, SUM(SALDO) AS SALDO FROM (" & documentos & ") X GROUP BY NUMCLIENTE, CLIENTE, DIRECCION, TELEFONO, VENDEDOR, LIMITECREDITO ORDER BY NUMCLIENTE",
+            "SELECT * FROM (" & documentos & ") X ORDER BY NUMCLIENTE, FECHAORDEN, NUMERO, CUOTA"),
+            ConMoneda(moneda, cotizacion, decimales, "@MONEDALIMITE", monedaLimite, "@COTIZACIONLIMITE", If(IsNumeric(cotizacionLimite), CDbl(cotizacionLimite), 1.0),
+                      "MONEDA", desMoneda, "EMPRESACONVENIO", desEmpresaConvenio, "TIPOFECHA", tipoFecha, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta,
+                      "DESDECLIENTE", desClienteDesde, "HASTACLIENTE", desClienteHasta, "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta,
+                      "DESDECOMPROBANTE", desComprobanteDesde, "HASTACOMPROBANTE", desComprobanteHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+                      "UNAHOJA", unaHoja, "TITULODIRECCION", tituloDireccion, "RESUMEN", resumen))
+    End Function
+
+#End Region
+
+
+#Region " Retenciones (the withholdings the customers made on their payments, or the company on its suppliers) "
+
+    ''' <summary>
+    ''' Retenciones: with tipo 1 the withholdings that the customers (CL) made on what they paid, in the
+    ''' currencies (M) and dates of the screen: the withholding lines of the cash receipts (CF of CI,
+    ''' condicionesContado; the customer of the invoices the receipt paid) and the withholdings of the
+    ''' collections (CRT of C, condicionesCredito and condicionesCobrador); with tipo 0 the withholdings
+    ''' that the company made on its suppliers' purchases (PR, supplier P, condicionesCompra), the
+    ''' voided ones left out. Amounts in the report's currency (to the cent: the screen hands on no
+    ''' decimals), by party and date.
+    ''' </summary>
+    Public Function InfRetenciones(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desDesde As String, ByVal desHasta As String,
+                                   ByVal desMonedaDesde As String, ByVal desMonedaHasta As String, ByVal moneda As Object, ByVal desMoneda As String,
+                                   ByVal cotizacion As String, ByVal condicionesContado As String, ByVal condicionesCredito As String, ByVal condicionesCobrador As String,
+                                   ByVal condicionesCompra As String, ByVal verSaldos As Integer, ByVal tipo As Long, ByVal tipoBusqueda As Long) As DataSet
+        Dim cliente As String = "RTRIM(CL.NUMCLIENTE) AS NUMERO, LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS NOMBRE, ISNULL(RTRIM(CL.RUC), '') AS RUC, "
+        Dim consulta As String
+        If tipo = 0 Then
+            consulta = "SELECT 'COMPRA' AS ORIGEN, RTRIM(P.NUMPROVEEDOR) AS NUMERO, LTRIM(RTRIM(ISNULL(P.APELLIDO, '')) + ' ' + RTRIM(ISNULL(P.NOMBRE, ''))) AS NOMBRE, " &
+                "ISNULL(RTRIM(P.RUC), '') AS RUC, RTRIM(PR.NUMRETEN) AS RETENCION, PR.FECHA AS FECHAORDEN, CONVERT(VARCHAR(10), PR.FECHA, 103) AS FECHA, " &
+                EnMoneda("ISNULL(PR.IMPORTE, 0)", "PR") & " AS IMPORTE FROM PAGORETENCION PR INNER JOIN PROVEEDOR P ON P.CODPROVEEDOR = PR.CODPROVEEDOR " &
+                "INNER JOIN MONEDA M ON M.CODMONEDA = PR.CODMONEDA WHERE PR.CODEMPRESA = @EMPRESA AND ISNULL(PR.ESTADO, 0) = 0 " & condicionesCompra
+        Else
+            consulta = "SELECT 'CONTADO' AS ORIGEN, " & cliente & "RTRIM(CF.NUMRETENCION) AS RETENCION, CI.FECINGRESO AS FECHAORDEN, CONVERT(VARCHAR(10), CI.FECINGRESO, 103) AS FECHA, " &
+                EnMoneda("ISNULL(CF.IMPORTE, 0)", "CF") & " AS IMPORTE FROM CAJAFORMACOBRO CF INNER JOIN CAJAINGRESOS CI ON CI.CODINGRESO = CF.CODINGRESO " &
+                "INNER JOIN CLIENTES CL ON CL.CODCLIENTE = (SELECT MAX(V.CODCLIENTE) FROM CAJAFACTURASCOBRADAS CFC INNER JOIN VENTAS V ON V.CODVENTA = CFC.CODVENTA WHERE CFC.CODINGRESO = CI.CODINGRESO) " &
+                "INNER JOIN MONEDA M ON M.CODMONEDA = CF.CODMONEDA WHERE CI.CODEMPRESA = @EMPRESA AND ISNULL(CF.NUMRETENCION, '') <> '' " & condicionesContado & " UNION ALL " &
+                "SELECT 'CREDITO', " & cliente & "RTRIM(CRT.NUMCOMPRARETEN), C.FECHACOBRO, CONVERT(VARCHAR(10), C.FECHACOBRO, 103), " &
+                "ROUND(CASE WHEN CR.CODMONEDA = @MONEDA THEN ISNULL(CRT.IMPORTE, 0) ELSE ISNULL(CRT.IMPORTE, 0) * ISNULL(C.COTIZACION1, 1) / @COTIZACION END, @DECIMALES) " &
+                "FROM COBRORETENCION CRT INNER JOIN COBRORETEN CR ON CR.CODCOMPRARETEN = CRT.CODCOMPRARETEN INNER JOIN COBRANZAS C ON C.CODCOBRANZA = CR.CODCOBRANZA " &
+                "INNER JOIN CLIENTES CL ON CL.CODCLIENTE = C.CODCLIENTE INNER JOIN MONEDA M ON M.CODMONEDA = CR.CODMONEDA " &
+                "WHERE CRT.CODEMPRESA = @EMPRESA " & condicionesCredito & condicionesCobrador
+        End If
+        Return LlenarInforme("Retenciones", "SELECT * FROM (" & consulta & ") X ORDER BY NUMERO, FECHAORDEN, RETENCION",
+            ConMoneda(moneda, cotizacion, 2, "MONEDA", desMoneda, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDE", desDesde, "HASTA", desHasta,
+                      "DESDEMONEDA", desMonedaDesde, "HASTAMONEDA", desMonedaHasta, "VERSALDOS", verSaldos, "TIPO", tipo))
+    End Function
+
+#End Region
+
+
+#Region " Control de facturas (the service station's invoices, dispatches and returns) "
+
+    ''' <summary>
+    ''' Control de Facturas: the invoices (V of VENTAS, condiciones), the dispatches (EXPEDICION,
+    ''' condicionesExp) and the returns (DEVOLUCION, condicionesDev) of the branches, registers, turns,
+    ''' users and customers of the screen, each with what its lines of the products of tipoProducto add
+    ''' up to (1 the fuels, the family 1 that the dispatch screens name COMBUSTIBLES; 2 the other
+    ''' products; else all) in the report's currency; a document with no such line is left out. With
+    ''' resumen 1 a row a kind of document; orden (" , FECHA", " , NUMERO"...) orders within a kind.
+    ''' </summary>
+    Public Function infControlFacturas(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
+                                       ByVal moneda As Object, ByVal desMoneda As String, ByVal cotizacion As String, ByVal decimales As Integer,
+                                       ByVal condiciones As String, ByVal resumen As Integer, ByVal caja As String, ByVal desTurnoDesde As String,
+                                       ByVal desTurnoHasta As String, ByVal condicionesExp As String, ByVal tipoProducto As Integer, ByVal modalidadPago As String,
+                                       ByVal tipo As String, ByVal condicionesDev As String, ByVal orden As String, ByVal codEmpresa As Long,
+                                       ByVal tipoPago As String) As DataSet
+        Dim familia As String = If(tipoProducto = 1, " AND P.CODFAMILIA = 1", If(tipoProducto = 2, " AND ISNULL(P.CODFAMILIA, 0) <> 1", ""))
+        Dim documentos As String = "SELECT * FROM (" & DocumentoControlado("FACTURA", "VENTAS", "CODVENTA", "NUMVENTA", "FECHAVENTA", "VENTASDETALLE", "D.CANTIDADVENTA * D.PRECIOVENTANETO", familia, condiciones) &
+            " UNION ALL " & DocumentoControlado("EXPEDICION", "EXPEDICION", "CODEXPEDICION", "NUMEXPEDICION", "FECHAEXPEDICION", "EXPEDICIONDETALLE", "D.CANTIDAD * D.PRECIOVENTANETO", familia, condicionesExp) &
+            " UNION ALL " & DocumentoControlado("DEVOLUCION", "DEVOLUCION", "CODDEVOLUCION", "NUMDEVOLUCION", "FECHADEVOLUCION", "DEVOLUCIONDETALLE", "D.CANTIDADDEVUELTA * D.PRECIONETO", familia, condicionesDev) &
+            ") X WHERE IMPORTE IS NOT NULL"
+        Return DeLaEmpresa(codEmpresa, empDescripcion).LlenarInforme("ControlFacturas", If(resumen = 1, "SELECT TIPO, COUNT(*) AS DOCUMENTOS, SUM(IMPORTE) AS IMPORTE FROM (" & documentos & ") Y GROUP BY TIPO ORDER BY TIPO",
+            documentos & Ordenado(If(orden = "", "TIPO, FECHA, NUMERO", "TIPO"), orden)),
+            ConMoneda(moneda, cotizacion, decimales, "MONEDA", desMoneda, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+                      "CAJA", caja, "DESDETURNO", desTurnoDesde, "HASTATURNO", desTurnoHasta, "MODALIDAD", modalidadPago, "PRODUCTOS", tipo, "TIPOPAGO", tipoPago, "RESUMEN", resumen))
+    End Function
+
+    ''' <summary>A document (V of tabla) with its kind, customer CL, register C, turn TU, user U and the sum of its lines (D of detalle, product P) of familia.</summary>
+    Private Shared Function DocumentoControlado(ByVal tipo As String, ByVal tabla As String, ByVal clave As String, ByVal numero As String, ByVal fecha As String,
+                                                ByVal detalle As String, ByVal importe As String, ByVal familia As String, ByVal condicion As String) As String
+        Return "SELECT '" & tipo & "' AS TIPO, V." & clave & " AS ORDEN, RTRIM(V." & numero & ") AS NUMERO, V." & fecha & " AS FECHA, RTRIM(TC.DESCOMPROBANTE) AS COMPROBANTE, " &
+            "ISNULL(RTRIM(CL.NUMCLIENTE), '') AS NUMCLIENTE, LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, ISNULL(RTRIM(C.NUMEROCAJA), '') AS CAJA, " &
+            "ISNULL(RTRIM(TU.DESTURNO), '') AS TURNO, ISNULL(RTRIM(U.DESUSUARIO), '') AS USUARIO, ISNULL(RTRIM(V.OBSERVACION), '') AS OBSERVACION, " &
+            EnMoneda("(SELECT SUM(" & importe & ") FROM " & detalle & " D INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE D." & clave & " = V." & clave & familia & ")", "V") & " AS IMPORTE " &
+            "FROM " & tabla & " V INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+            "LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = V.CODCLIENTE LEFT JOIN USUARIO U ON U.CODUSUARIO = V.CODUSUARIO LEFT JOIN CAJA C ON C.NUMCAJA = V.NUMCAJA " &
+            "LEFT JOIN TURNO TU ON TU.CODTURNO = V.CODTURNO WHERE V.CODEMPRESA = @EMPRESA " & condicion
+    End Function
+
+#End Region
+
+
+#Region " Comprobantes de vendedores (the sellers' voucher ranges) "
+
+    ''' <summary>
+    ''' Comprobantes de Vendedores: the voucher ranges that the sellers (VD) hold (NR, the RANGOVENDEDOR
+    ''' that the sales screens number their vouchers from) of the branches (S), voucher kinds (T),
+    ''' validity dates and sellers of condiciones, with their point of issue, stamp, range and last
+    ''' number used; in the screen's order, else by branch, kind and seller.
+    ''' </summary>
+    Public Function infRangoVendedor(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal comprobanteDesde As String, ByVal comprobanteHasta As String,
+                                     ByVal vendedorDesde As String, ByVal vendedorHasta As String, ByVal desVendedorDesde As String, ByVal desVendedorHasta As String,
+                                     ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal codEmpresa As Long, ByVal titulo As String,
+                                     ByVal condiciones As String, ByVal orden As String) As DataSet
+        Return DeLaEmpresa(codEmpresa, empDescripcion).LlenarInforme("RangoVendedor", "SELECT RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(T.NUMTIPOCOMPRO) AS NUMTIPOCOMPRO, " &
+            "RTRIM(T.DESCOMPROBANTE) AS DESCOMPROBANTE, RTRIM(VD.NUMVENDEDOR) AS NUMVENDEDOR, RTRIM(VD.DESVENDEDOR) AS DESVENDEDOR, RTRIM(NR.PUNTOEXPEDISION) AS PUNTOEXPEDISION, " &
+            "RTRIM(NR.NROTIMBRADO) AS NROTIMBRADO, NR.RANGO1, NR.RANGO2, NR.ULTIMO, CONVERT(VARCHAR(10), NR.FECHAVALIDEZ, 103) AS FECHAVALIDEZ FROM RANGOVENDEDOR NR " &
+            "INNER JOIN VENDEDOR VD ON VD.CODVENDEDOR = NR.CODVENDEDOR INNER JOIN TIPOCOMPROBANTE T ON T.CODCOMPROBANTE = NR.CODCOMPROBANTE " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = NR.CODSUCURSAL WHERE NR.CODEMPRESA = @EMPRESA " & condiciones & Ordenado("NUMSUCURSAL, NUMTIPOCOMPRO, NUMVENDEDOR", orden),
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDECOMPROBANTE", comprobanteDesde, "HASTACOMPROBANTE", comprobanteHasta,
+            "DESDEVENDEDOR", desVendedorDesde, "HASTAVENDEDOR", desVendedorHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "TITULO", titulo)
+    End Function
+
+#End Region
+
+
+    ''' <summary>
+    ''' These listings for the company that the screen hands in: the screens that make their own
+    ''' Informes leave its company unset.
+    ''' </summary>
+    Private Function DeLaEmpresa(ByVal codEmpresa As Long, ByVal desEmpresa As String) As Informes
+        Return New Informes With {.empCodigo = codEmpresa, .empDescripcion = desEmpresa}
+    End Function
+
+
+#Region " Existencia detallada por depósito (the stock of each deposit of a branch) "
+
+    ''' <summary>
+    ''' Existencia de Productos Detallado: the stock of the products (P, its family F, line L, group R,
+    ''' supplier PR and business line LN) of condicion in each deposit (SUC, a branch marked ESTADO2 1)
+    ''' of the branches S it belongs to; with serie, one row a serialised unit in stock (TPYSTOCK or
+    ''' EQUIPOSSTOCK) and its number; the cost is the average one when promedio is 1. Its rows are the
+    ''' layout's Detalle: Campo1-2 the product, Campo9-10 the deposit, Campo15 the branch, Campo16 the
+    ''' unit's number, Numero1 the quantity.
+    ''' </summary>
+    Public Function infRangoExistenciaDetallado2(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String,
+                                                 ByVal desProductoDesde As String, ByVal desProductoHasta As String, ByVal producto1 As String, ByVal desFamiliaDesde As String,
+                                                 ByVal desFamiliaHasta As String, ByVal desLineaNegocioDesde As String, ByVal desLineaNegocioHasta As String, ByVal producto2 As String,
+                                                 ByVal desLineaDesde As String, ByVal desLineaHasta As String, ByVal producto3 As String, ByVal desRubroDesde As String,
+                                                 ByVal desRubroHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal titulo As Byte,
+                                                 ByVal condicion As String, ByVal orden As String, ByVal tipo As Integer, ByVal promedio As Byte,
+                                                 ByVal existenciaNegativa As Byte, ByVal total As Byte, ByVal serie As Boolean) As DataSet
+        Return ExistenciaPorDeposito(condicion, orden, If(serie, UnidadesEnStock("TPYSTOCK", "NUMPTY") & " UNION ALL " & UnidadesEnStock("EQUIPOSSTOCK", "ESN"), ""), "",
+            "Campo1", "Campo2", "Campo9", "@COSTO", promedio, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDEPROVEEDOR", desProveedorDesde,
+            "HASTAPROVEEDOR", desProveedorHasta, "DESDEPRODUCTO", desProductoDesde, "HASTAPRODUCTO", desProductoHasta, "DESDEFAMILIA", desFamiliaDesde, "HASTAFAMILIA", desFamiliaHasta,
+            "DESDELINEANEGOCIO", desLineaNegocioDesde, "HASTALINEANEGOCIO", desLineaNegocioHasta, "DESDELINEA", desLineaDesde, "HASTALINEA", desLineaHasta,
+            "DESDERUBRO", desRubroDesde, "HASTARUBRO", desRubroHasta, "PRODUCTO1", producto1, "PRODUCTO2", producto2, "PRODUCTO3", producto3, "FECHADESDE", fechaDesde,
+            "FECHAHASTA", fechaHasta, "TITULO", titulo, "TIPO", tipo, "EXISTENCIANEGATIVA", existenciaNegativa, "TOTAL", total)
+    End Function
+
+    ''' <summary>
+    ''' Existencia de Productos Detallado Reconstruido: the same stock by deposit as it stood at the end
+    ''' of the cut-off day (corte; the stock now less what came in and went out after it), the units of
+    ''' TPYSTOCK (soloTpy 0) or of EQUIPOSSTOCK (1) that were in stock then with serie. Detalle: Campo7-8
+    ''' the product, Campo12 and Campo10 the deposit, Campo15 the branch, Campo16 the unit's number,
+    ''' Numero1 the quantity.
+    ''' </summary>
+    Public Function infRangoExistenciaDetalladoReconstruido(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                                            ByVal producto1 As String, ByVal desFamiliaDesde As String, ByVal desFamiliaHasta As String, ByVal desLineaNegocioDesde As String,
+                                                            ByVal desLineaNegocioHasta As String, ByVal producto2 As String, ByVal desLineaDesde As String, ByVal desLineaHasta As String,
+                                                            ByVal producto3 As String, ByVal desRubroDesde As String, ByVal desRubroHasta As String, ByVal fechaDesde As String,
+                                                            ByVal fechaHasta As String, ByVal titulo As Byte, ByVal condicion As String, ByVal orden As String, ByVal tipo As Byte,
+                                                            ByVal corteCodigo As Byte, ByVal corteFamilia As Byte, ByVal corteDescripcion As Byte, ByVal serie As Boolean,
+                                                            ByVal corte As String, ByVal soloTpy As Integer) As DataSet
+        Dim despues As String = If(corte = "", "", "(SELECT SUM(MV.ENTRADA - MV.SALIDA) FROM (" & MovimientosProducto & ") MV WHERE MV.CODPRODUCTO = PSS.CODPRODUCTO " &
+            "AND MV.CODSUCURSAL = PSS.CODSUCURSAL AND MV.FECHA >= DATEADD(DAY, 1, CAST(@CORTE AS DATETIME)))")
+        Dim unidades As String = If(soloTpy = 0, UnidadesEnStock("TPYSTOCK", "NUMPTY", corte <> ""), UnidadesEnStock("EQUIPOSSTOCK", "ESN", corte <> ""))
+        Return ExistenciaPorDeposito(condicion, orden, If(serie, unidades, ""), despues, "Campo7", "Campo8", "Campo12", "@CORTE", corte, "@COSTO", 0,
+            "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta, "DESDEPRODUCTO", desProductoDesde, "HASTAPRODUCTO", desProductoHasta,
+            "DESDEFAMILIA", desFamiliaDesde, "HASTAFAMILIA", desFamiliaHasta, "DESDELINEANEGOCIO", desLineaNegocioDesde, "HASTALINEANEGOCIO", desLineaNegocioHasta,
+            "DESDELINEA", desLineaDesde, "HASTALINEA", desLineaHasta, "DESDERUBRO", desRubroDesde, "HASTARUBRO", desRubroHasta, "PRODUCTO1", producto1, "PRODUCTO2", producto2,
+            "PRODUCTO3", producto3, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "FECHACORTE", corte, "TITULO", titulo, "TIPO", tipo,
+            "CORTECODIGO", corteCodigo, "CORTEFAMILIA", corteFamilia, "CORTEDESCRIPCION", corteDescripcion)
+    End Function
+
+    ''' <summary>
+    ''' The stock records (PSS) of the deposits (SUC) and their branch (S), less despues when one is
+    ''' given; with unidades (a query of CODPRODUCTO, CODSUCURSAL, SERIE), one row a unit, each counting 1.
+    ''' The product's code, description and the deposit's number go to the columns that the layout names.
+    ''' </summary>
+    Private Function ExistenciaPorDeposito(ByVal condicion As String, ByVal orden As String, ByVal unidades As String, ByVal despues As String, ByVal campoCodigo As String,
+                                           ByVal campoDescripcion As String, ByVal campoDeposito As String, ByVal ParamArray valores() As Object) As DataSet
+        Dim cantidad As String = If(unidades = "", "ISNULL(PSS.CANTIDAD, 0)" & If(despues = "", "", " - ISNULL(" & despues & ", 0)"), "1")
+        Return LlenarInforme("Detalle", "SELECT X.*, CODIGO AS " & campoCodigo & ", DESCRIPCION AS " & campoDescripcion & ", DEPOSITO AS " & campoDeposito & ", DESDEPOSITO AS Campo10, " &
+            "SUCURSAL AS Campo15, SERIE AS Campo16, CANTIDAD AS Numero1, COSTO AS Numero2, CANTIDAD * COSTO AS Numero3 FROM (SELECT RTRIM(P.CODIGOBARRA) AS CODIGO, " &
+            "RTRIM(P.DESPRODUCTO) AS DESCRIPCION, P.FECHAINGRESO AS ORDENFECHAINGRESO, ISNULL(RTRIM(F.DESFAMILIA), '') AS FAMILIA, RTRIM(SUC.NUMSUCURSAL) AS DEPOSITO, " &
+            "RTRIM(SUC.DESSUCURSAL) AS DESDEPOSITO, RTRIM(S.DESSUCURSAL) AS SUCURSAL, " & If(unidades = "", "''", "RTRIM(U.SERIE)") & " AS SERIE, " & cantidad & " AS CANTIDAD, " &
+            "CASE WHEN @COSTO = 1 THEN ISNULL(P.COSTOPP, 0) ELSE 0 END AS COSTO FROM PRODUCTOSUCURSAL PSS " &
+            "INNER JOIN SUCURSAL SUC ON SUC.CODSUCURSAL = PSS.CODSUCURSAL AND SUC.ESTADO2 = 1 INNER JOIN SUCURSAL S ON S.CODSUCURSAL = SUC.CODSUCURSALPERTENECE " &
+            If(unidades = "", "", "INNER JOIN (" & unidades & ") U ON U.CODPRODUCTO = PSS.CODPRODUCTO AND U.CODSUCURSAL = PSS.CODSUCURSAL ") &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = PSS.CODPRODUCTO LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA " &
+            "LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO LEFT JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = P.CODPROVEEDOR LEFT JOIN LINEANEGOCIO LN ON LN.CODLINEANEGOCIO = P.CODLINEANEGOCIO " &
+            "WHERE P.CODEMPRESA = @EMPRESA " & condicion & ") X" & Ordenado("SUCURSAL, DEPOSITO", orden), valores)
+    End Function
+
+    ''' <summary>
+    ''' The serialised units of tabla (their number in numero) in stock, or, enElCorte, also those
+    ''' that a sale after the cut-off day (@CORTE) took out.
+    ''' </summary>
+    Private Shared Function UnidadesEnStock(ByVal tabla As String, ByVal numero As String, Optional ByVal enElCorte As Boolean = False) As String
+        Return "SELECT T.CODPRODUCTO, T.CODSUCURSAL, T." & numero & " AS SERIE FROM " & tabla & " T WHERE ISNULL(T.ESTADO, 0) = 0" &
+            If(enElCorte, " OR EXISTS (SELECT 1 FROM VENTAS V WHERE V.CODVENTA = T.CODVENTA AND V.FECHAVENTA >= DATEADD(DAY, 1, CAST(@CORTE AS DATETIME)))", "")
+    End Function
+
+#End Region
+
+
+#Region " Cobranzas POS (the collections taken on the POS devices) "
+
+    ''' <summary>
+    ''' Cobranzas POS: the collections (C) that the billing agents (F) took on the POS devices (E) in
+    ''' the ranges of condiciones, with their customer (CL); agrupado 1 orders them by date, agent and
+    ''' device, 2 by date and device, 3 sums them by date and device.
+    ''' </summary>
+    Public Function infCobranzasPOS(ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desEquipoDesde As String, ByVal desEquipoHasta As String,
+                                    ByVal desFacturadorDesde As String, ByVal desFacturadorHasta As String, ByVal condiciones As String, ByVal agrupado As Integer) As DataSet
+        Dim cobranzas As String = "SELECT C.FECHAPROCESO AS FECHAORDEN, CONVERT(VARCHAR(10), C.FECHAPROCESO, 103) AS FECHA, RTRIM(F.NUMFACTURADOR) AS NUMFACTURADOR, " &
+            "RTRIM(F.DESFACTURADOR) AS FACTURADOR, RTRIM(E.NUMEQUIPO) AS NUMEQUIPO, RTRIM(E.DESEQUIPO) AS EQUIPO, RTRIM(C.NUMCOMPROBANTE) AS COMPROBANTE, " &
+            "ISNULL(RTRIM(CL.NUMCLIENTE), '') AS NUMCLIENTE, LTRIM(RTRIM(ISNULL(CL.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CL.NOMBRE, ''))) AS CLIENTE, ISNULL(C.IMPORTECOBRO, 0) AS IMPORTE " &
+            "FROM COBRANZAS C INNER JOIN FACTURADOR F ON F.CODFACTURADOR = C.CODFACTURADOR INNER JOIN EQUIPOSPOS E ON E.CODEQUIPO = C.CODEQUIPO " &
+            "LEFT JOIN CLIENTES CL ON CL.CODCLIENTE = C.CODCLIENTE WHERE C.CODEMPRESA = @EMPRESA " & condiciones
+        Return LlenarInforme("CobranzasPOS", If(agrupado = 3, "SELECT FECHAORDEN, FECHA, NUMEQUIPO, EQUIPO, COUNT(*) AS COBRANZAS, SUM(IMPORTE) AS IMPORTE FROM (" & cobranzas &
+            ") X GROUP BY FECHAORDEN, FECHA, NUMEQUIPO, EQUIPO ORDER BY FECHAORDEN, NUMEQUIPO",
+            "SELECT * FROM (" & cobranzas & ") X ORDER BY FECHAORDEN, " & If(agrupado = 1, "NUMFACTURADOR, ", "") & "NUMEQUIPO, COMPROBANTE"),
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDEEQUIPO", desEquipoDesde, "HASTAEQUIPO", desEquipoHasta,
+            "DESDEFACTURADOR", desFacturadorDesde, "HASTAFACTURADOR", desFacturadorHasta, "AGRUPADO", agrupado)
+    End Function
+
+#End Region
+
 
 End Class
 End Namespace
