@@ -1669,5 +1669,71 @@ Partial Public Class Informes
 #End Region
 
 
+#Region " Estadístico de ventas consolidado (quantities by month, or the profit, of every branch together) "
+
+    ''' <summary>
+    ''' Estadístico de Ventas Consolidado, quantities: what each product (P, line L, group R) sold in the
+    ''' sales in force of all the branches of condiciones (V, S, P, F, L, R) in each month from
+    ''' fechaDesde to fechaHasta (dd/MM/yyyy), by line and/or group when the screen sections them.
+    ''' </summary>
+    Public Function InfEstadisticoVentasCantidadC(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal sucursalDesde As String,
+                                                  ByVal desSucursalDesde As String, ByVal sucursalHasta As String, ByVal desSucursalHasta As String, ByVal productoDesde As String,
+                                                  ByVal desProductoDesde As String, ByVal productoHasta As String, ByVal desProductoHasta As String, ByVal familiaDesde As String,
+                                                  ByVal desFamiliaDesde As String, ByVal familiaHasta As String, ByVal desFamiliaHasta As String, ByVal lineaDesde As String,
+                                                  ByVal desLineaDesde As String, ByVal lineaHasta As String, ByVal desLineaHasta As String, ByVal rubroDesde As String,
+                                                  ByVal desRubroDesde As String, ByVal rubroHasta As String, ByVal desRubroHasta As String, ByVal fechaDesde As String,
+                                                  ByVal fechaHasta As String, ByVal seccionarLinea As Boolean, ByVal seccionarRubro As Boolean, ByVal condiciones As String,
+                                                  ByVal orden As String) As DataSet
+        Return DeLaEmpresa(codEmpresa, desEmpresa).LlenarInforme("EstadisticoVentasConsolidado", "SELECT ISNULL(RTRIM(L.DESLINEA), '') AS DESLINEA, ISNULL(RTRIM(R.DESRUBRO), '') AS DESRUBRO, " &
+            "RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, YEAR(V.FECHAVENTA) * 100 + MONTH(V.FECHAVENTA) AS MES, SUM(ISNULL(D.CANTIDADVENTA, 0)) AS CANTIDAD " &
+            VentasProducto & "AND V.FECHAVENTA >= CAST(@DESDE AS DATETIME) AND V.FECHAVENTA < DATEADD(DAY, 1, CAST(@HASTA AS DATETIME)) " & condiciones &
+            " GROUP BY L.DESLINEA, R.DESRUBRO, P.CODIGOBARRA, P.DESPRODUCTO, YEAR(V.FECHAVENTA) * 100 + MONTH(V.FECHAVENTA)" & Seccionado(seccionarLinea, seccionarRubro, orden, "DESPRODUCTO, MES"),
+            "@DESDE", fechaDesde, "@HASTA", fechaHasta, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+            "DESDEPRODUCTO", desProductoDesde, "HASTAPRODUCTO", desProductoHasta, "DESDEFAMILIA", desFamiliaDesde, "HASTAFAMILIA", desFamiliaHasta,
+            "DESDELINEA", desLineaDesde, "HASTALINEA", desLineaHasta, "DESDERUBRO", desRubroDesde, "HASTARUBRO", desRubroHasta)
+    End Function
+
+    ''' <summary>
+    ''' Estadístico de Ventas Consolidado, profit: what each product (P, line LI, group R) sold in the
+    ''' sales in force of condicionesVenta (V, S, F, LI, R) and what came back in the returns in force
+    ''' of condicionesDevolucion (D, S, FA, LI, RU), netted: units, amount and average cost in the
+    ''' report's currency and the profit, by line and/or group when the screen sections them.
+    ''' </summary>
+    Public Function InfEstadisticoVentasUtilidad(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal fechaDesde As String,
+                                                 ByVal fechaHasta As String, ByVal sucursalDesde As String, ByVal sucursalHasta As String, ByVal productoDesde As String,
+                                                 ByVal productoHasta As String, ByVal familiaDesde As String, ByVal familiaHasta As String, ByVal lineaDesde As String,
+                                                 ByVal lineaHasta As String, ByVal rubroDesde As String, ByVal rubroHasta As String, ByVal moneda As Long,
+                                                 ByVal cotizacion As String, ByVal cotizacionValor As Double, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                                 ByVal desFamiliaDesde As String, ByVal desFamiliaHasta As String, ByVal desLineaDesde As String, ByVal desLineaHasta As String,
+                                                 ByVal desRubroDesde As String, ByVal desRubroHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                                 ByVal decimales As Integer, ByVal seccionarLinea As Boolean, ByVal seccionarRubro As Boolean, ByVal condicionesVenta As String,
+                                                 ByVal condicionesDevolucion As String) As DataSet
+        Dim ventas As String = "SELECT ISNULL(RTRIM(LI.DESLINEA), '') AS DESLINEA, ISNULL(RTRIM(R.DESRUBRO), '') AS DESRUBRO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, " &
+            "RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, ISNULL(VD.CANTIDADVENTA, 0) AS CANTIDAD, " & EnMoneda("ISNULL(VD.CANTIDADVENTA, 0) * ISNULL(VD.PRECIOVENTANETO, 0)", "V") & " AS IMPORTE, " &
+            EnMoneda("ISNULL(VD.CANTIDADVENTA, 0) * ISNULL(VD.COSTOPROMEDIO, 0)", "V") & " AS COSTO FROM VENTAS V INNER JOIN VENTASDETALLE VD ON VD.CODVENTA = V.CODVENTA " &
+            "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = VD.CODPRODUCTO INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN FAMILIA F ON F.CODFAMILIA = P.CODFAMILIA " &
+            "LEFT JOIN LINEA LI ON LI.CODLINEA = P.CODLINEA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO WHERE V.CODEMPRESA = @EMPRESA AND ISNULL(V.ESTADO, 0) = 0 " & condicionesVenta
+        Dim devoluciones As String = "SELECT ISNULL(RTRIM(LI.DESLINEA), ''), ISNULL(RTRIM(RU.DESRUBRO), ''), RTRIM(P.CODIGOBARRA), RTRIM(P.DESPRODUCTO), -ISNULL(DD.CANTIDADDEVUELTA, 0), " &
+            "-" & EnMoneda("ISNULL(DD.CANTIDADDEVUELTA, 0) * ISNULL(DD.PRECIONETO, 0)", "D") & ", -" & EnMoneda("ISNULL(DD.CANTIDADDEVUELTA, 0) * ISNULL(DD.COSTOPROMEDIO, 0)", "D") & " " &
+            "FROM DEVOLUCION D INNER JOIN DEVOLUCIONDETALLE DD ON DD.CODDEVOLUCION = D.CODDEVOLUCION INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = DD.CODPRODUCTO " &
+            "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = D.CODSUCURSAL LEFT JOIN FAMILIA FA ON FA.CODFAMILIA = P.CODFAMILIA LEFT JOIN LINEA LI ON LI.CODLINEA = P.CODLINEA " &
+            "LEFT JOIN RUBRO RU ON RU.CODRUBRO = P.CODRUBRO WHERE D.CODEMPRESA = @EMPRESA AND ISNULL(D.ESTADO, 0) = 0 " & condicionesDevolucion
+        Return DeLaEmpresa(codEmpresa, desEmpresa).LlenarInforme("EstadisticoVentasUtilidad", "SELECT DESLINEA, DESRUBRO, CODIGOBARRA, DESPRODUCTO, SUM(CANTIDAD) AS CANTIDAD, " &
+            "SUM(IMPORTE) AS IMPORTE, SUM(COSTO) AS COSTO, SUM(IMPORTE) - SUM(COSTO) AS UTILIDAD FROM (" & ventas & " UNION ALL " & devoluciones & ") X " &
+            "GROUP BY DESLINEA, DESRUBRO, CODIGOBARRA, DESPRODUCTO" & Seccionado(seccionarLinea, seccionarRubro, "", "DESPRODUCTO"),
+            ConMoneda(moneda, cotizacion, decimales, "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "DESDESUCURSAL", desSucursalDesde, "HASTASUCURSAL", desSucursalHasta,
+                      "DESDEPRODUCTO", desProductoDesde, "HASTAPRODUCTO", desProductoHasta, "DESDEFAMILIA", desFamiliaDesde, "HASTAFAMILIA", desFamiliaHasta,
+                      "DESDELINEA", desLineaDesde, "HASTALINEA", desLineaHasta, "DESDERUBRO", desRubroDesde, "HASTARUBRO", desRubroHasta))
+    End Function
+
+    ''' <summary>The ORDER BY of a statistic sectioned by line and/or group: those first, then the screen's order or the rest.</summary>
+    Private Shared Function Seccionado(ByVal linea As Boolean, ByVal rubro As Boolean, ByVal orden As String, ByVal resto As String) As String
+        Dim secciones As String = If(linea, "DESLINEA, ", "") & If(rubro, "DESRUBRO, ", "")
+        Return Ordenado(secciones & resto, If(orden <> "", secciones & orden.Trim.TrimStart(","c), ""))
+    End Function
+
+#End Region
+
+
 End Class
 End Namespace
