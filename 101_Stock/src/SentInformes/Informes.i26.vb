@@ -467,7 +467,7 @@ Partial Public Class Informes
     ''' </summary>
     Public Function infVentasIVA(ByVal codEmpresa As Long, ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
                                  ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal condiciones As String) As DataSet
-        Return LlenarInforme("VentasIVA", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(V.NUMVENTA) AS NUMERO, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHA, " &
+        Return DeLaEmpresa(codEmpresa, empDescripcion).LlenarInforme("VentasIVA", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(V.NUMVENTA) AS NUMERO, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHA, " &
             "ISNULL(RTRIM(CLI.RUC), '') AS RUC, RTRIM(ISNULL(CLI.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CLI.NOMBRE, '')) AS CLIENTE, ISNULL(V.TOTALEXENTA, 0) AS EXENTA, " &
             "ISNULL(V.TOTALGRAVADA, 0) AS GRAVADA, ISNULL(V.TOTALIVA, 0) AS IVA, ISNULL(V.TOTALVENTA, 0) AS TOTAL " &
             "FROM VENTAS V INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN CLIENTES CLI ON CLI.CODCLIENTE = V.CODCLIENTE " &
@@ -482,7 +482,7 @@ Partial Public Class Informes
     ''' </summary>
     Public Function infNCIVA(ByVal codEmpresa As Long, ByVal desClienteDesde As String, ByVal desClienteHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String,
                              ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal condiciones As String) As DataSet
-        Return LlenarInforme("NCIVA", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(D.NUMDEVOLUCION) AS NUMERO, CONVERT(VARCHAR(10), D.FECHADEVOLUCION, 103) AS FECHA, " &
+        Return DeLaEmpresa(codEmpresa, empDescripcion).LlenarInforme("NCIVA", "SELECT S.NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, RTRIM(D.NUMDEVOLUCION) AS NUMERO, CONVERT(VARCHAR(10), D.FECHADEVOLUCION, 103) AS FECHA, " &
             "ISNULL(RTRIM(CLI.RUC), '') AS RUC, RTRIM(ISNULL(CLI.APELLIDO, '')) + ' ' + RTRIM(ISNULL(CLI.NOMBRE, '')) AS CLIENTE, " &
             "ISNULL(SUM(DD.CANTIDADDEVUELTA * DD.PRECIONETO), 0) AS GRAVADA, ISNULL(SUM(DD.CANTIDADDEVUELTA * DD.IVA), 0) AS IVA, " &
             "ISNULL(SUM(DD.CANTIDADDEVUELTA * DD.PRECIOBRUTO), 0) AS TOTAL FROM DEVOLUCION D INNER JOIN SUCURSAL S ON S.CODSUCURSAL = D.CODSUCURSAL " &
