@@ -50,7 +50,7 @@ namespace Stock
 					return;
 				}
 				//Para buscar la fecha de validez segun el comprobante y el vendedor
-				validez = Principal.funcion.Descripcion_Tabla("convert(varchar,ISNULL(FECHAVALIDEZ,''),103)", "RANGOVENDEDOR", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(" CODCOMPROBANTE = ", TextBox3.Tag), " AND CODVENDEDOR")), Conversions.ToString(TextBox7.Tag), Principal.EmpCodigo);
+				validez = Principal.funcion.Descripcion_Tabla("convert(varchar,ISNULL(FECHAVALIDEZ,''),103)", "RANGOVENDEDOR", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(" CODCOMPROBANTE = ", TextBox3.Tag), " AND CODVENDEDOR")), Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo));
 				if (Operators.CompareString(validez, "0", false) != 0)
 				{
 					Principal.FechaValidez = Conversions.ToString(Conversions.ToDate(validez));
@@ -203,7 +203,7 @@ namespace Stock
 						if (Operators.CompareString(cmdGrabar.Text, "&GrabarMod.", false) != 0)
 						{
 							string VarEsTroll = "";
-							VarEsTroll = Principal.funcion.Descripcion_Tabla("NUMVENTATIMBRADO", "VENTAS", "CODVENTA", TextBox1.Text, Principal.EmpCodigo);
+							VarEsTroll = Principal.funcion.Descripcion_Tabla("NUMVENTATIMBRADO", "VENTAS", "CODVENTA", TextBox1.Text, Conversions.ToString(Principal.EmpCodigo));
 							if (Operators.CompareString(VarEsTroll, NumeroSugerido, false) != 0)
 								Mensajes("Registro grabado correctamente con Número " + VarEsTroll);
 							else
@@ -214,7 +214,7 @@ namespace Stock
 						else
 						{
 							string VarEsTroll = "";
-							VarEsTroll = Principal.funcion.Descripcion_Tabla("NUMVENTATIMBRADO", "VENTAS", "CODVENTA", TextBox1.Text, Principal.EmpCodigo);
+							VarEsTroll = Principal.funcion.Descripcion_Tabla("NUMVENTATIMBRADO", "VENTAS", "CODVENTA", TextBox1.Text, Conversions.ToString(Principal.EmpCodigo));
 							if (Operators.CompareString(VarEsTroll, NumeroSugerido, false) != 0)
 								Mensajes("Registro modificado correctamente con Número " + VarEsTroll);
 							else
@@ -296,7 +296,7 @@ namespace Stock
 
 				if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(Tag, 10, false)))
 				{
-					Label86.Text = Principal.funcion.Descripcion_Tabla("NUMVENTATIMBRADO", "VENTAS", "CODVENTA", TextBox1.Text, Principal.EmpCodigo);
+					Label86.Text = Principal.funcion.Descripcion_Tabla("NUMVENTATIMBRADO", "VENTAS", "CODVENTA", TextBox1.Text, Conversions.ToString(Principal.EmpCodigo));
 					Panel12.Visible = true;
 					cmdAceptarGrabacion.Focus();
 				}

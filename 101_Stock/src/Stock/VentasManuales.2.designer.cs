@@ -35,7 +35,7 @@ namespace Stock
 				}
 				else if (Conversions.ToLong(Principal.funcion.Maximo("CODVENTA", Conversions.ToString($"VENTASASR WHERE CODTRANSFERENCIA = {TextBox40.Tag}"))) > 0L)
 				{
-					Mensajes($"Número de ACR ya se encuentra en la Factura Nº {Principal.funcion.Descripcion_Tabla("NUMVENTA", "VENTAS", "CODVENTA", Conversions.ToString(Principal.funcion.Maximo("CODVENTA", Conversions.ToString($"{"VENTASASR WHERE CODTRANSFERENCIA = "}{TextBox40.Tag}"))), Principal.EmpCodigo)}");
+					Mensajes($"Número de ACR ya se encuentra en la Factura Nº {Principal.funcion.Descripcion_Tabla("NUMVENTA", "VENTAS", "CODVENTA", Conversions.ToString(Principal.funcion.Maximo("CODVENTA", Conversions.ToString($"{"VENTASASR WHERE CODTRANSFERENCIA = "}{TextBox40.Tag}"))), Conversions.ToString(Principal.EmpCodigo))}");
 					TextBox40.Text = "";
 					TextBox40.Focus();
 					DesBloquearControles();
@@ -126,7 +126,7 @@ namespace Stock
 			objDr = sentVentas.ObtenerManoObra(Conversions.ToLong(TextBox39.Tag));
 			if (objDr.HasRows)
 			{
-				TextBox9.Text = Conversions.ToString(Principal.funcion.Descripcion_Tabla("CODIGOBARRA", "PRODUCTOS", "CODPRODUCTO", Conversions.ToString(Principal.MANOOBRA), Principal.EmpCodigo));
+				TextBox9.Text = Conversions.ToString(Principal.funcion.Descripcion_Tabla("CODIGOBARRA", "PRODUCTOS", "CODPRODUCTO", Conversions.ToString(Principal.MANOOBRA), Conversions.ToString(Principal.EmpCodigo)));
 				CantidadAux1 = 1m;
 				RetornarPrioridad = Conversions.ToLong(TextBox14.Tag);
 				objDr.Read();
@@ -181,12 +181,12 @@ namespace Stock
 			{
 				while (objDr.Read())
 				{
-					TextBox9.Text = Conversions.ToString(Principal.funcion.Descripcion_Tabla("CODIGOBARRA", "PRODUCTOS", "CODPRODUCTO", Conversions.ToString(objDr["CODPRODUCTO"]), Principal.EmpCodigo));
+					TextBox9.Text = Conversions.ToString(Principal.funcion.Descripcion_Tabla("CODIGOBARRA", "PRODUCTOS", "CODPRODUCTO", Conversions.ToString(objDr["CODPRODUCTO"]), Conversions.ToString(Principal.EmpCodigo)));
 					CantidadAux1 = Conversions.ToDecimal(objDr["CANTIDAD"]);
 					RetornarPrioridad = Conversions.ToLong(TextBox14.Tag);
 					TextBox9_Validated(RuntimeHelpers.GetObjectValue(sender), e);
 					TxtMoneda3.Text = Conversions.ToString(objDr["CANTIDAD"]);
-					LoDevuelto = Conversions.ToDecimal(Principal.funcion.Descripcion_Tabla("'') AS NADA, ISNULL(SUM(DD.CANTIDAD),0", "OTDEVOLUCIONCABECERA DC, OTDEVOLUCIONDETALLE DD ", Conversions.ToString($"{"DD.CODPRODUCTO = "}{objDr["CODPRODUCTO"]}{" AND DC.CODOTPEDIDO = "}{objDr["CODOTPEDIDO"]}{" AND DC.CODOTDEVOLUCION = DD.CODOTDEVOLUCION  "}{" AND DC.CODEMPRESA = "}{Principal.EmpCodigo}{"----"}"), "", Principal.EmpCodigo));
+					LoDevuelto = Conversions.ToDecimal(Principal.funcion.Descripcion_Tabla("'') AS NADA, ISNULL(SUM(DD.CANTIDAD),0", "OTDEVOLUCIONCABECERA DC, OTDEVOLUCIONDETALLE DD ", Conversions.ToString($"{"DD.CODPRODUCTO = "}{objDr["CODPRODUCTO"]}{" AND DC.CODOTPEDIDO = "}{objDr["CODOTPEDIDO"]}{" AND DC.CODOTDEVOLUCION = DD.CODOTDEVOLUCION  "}{" AND DC.CODEMPRESA = "}{Principal.EmpCodigo}{"----"}"), "", Conversions.ToString(Principal.EmpCodigo)));
 					if (decimal.Compare(decimal.Subtract(Conversions.ToDecimal(TxtMoneda3.Text), LoDevuelto), 0m) <= 0)
 					{
 						continue;

@@ -524,12 +524,12 @@ namespace Stock {
 				// used instead.
 				TextBox36.Tag = RetornarPrioridad;
 				TextBox36.Text = Principal.funcion.Descripcion_Tabla("NUMPRIORIDAD", "PRECIOPRIORIDAD", "CODPRIORIDAD",
-					Conversions.ToString(TextBox36.Tag), Principal.EmpCodigo);
+					Conversions.ToString(TextBox36.Tag), Conversions.ToString(Principal.EmpCodigo));
 				if (Operators.ConditionalCompareObjectEqual(TextBox36.Tag, 0, false))
 				{
 					TextBox36.Tag = RuntimeHelpers.GetObjectValue(TextBox14.Tag);
 					TextBox36.Text = Principal.funcion.Descripcion_Tabla("NUMPRIORIDAD", "PRECIOPRIORIDAD", "CODPRIORIDAD", 
-						Conversions.ToString(TextBox36.Tag), Principal.EmpCodigo);
+						Conversions.ToString(TextBox36.Tag), Conversions.ToString(Principal.EmpCodigo));
 				}
 			}
 		}

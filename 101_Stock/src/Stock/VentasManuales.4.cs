@@ -26,7 +26,7 @@ namespace Stock
                     // Enter key pressed
                     if (TextBox2.Text.Trim().Length == 0)
                     {
-                        TextBox2.Text = Principal.funcion.Descripcion_Tabla("NUMCLIENTE", "CLIENTES", "CODCLIENTE", Conversions.ToString(CodClienteGeneral), Principal.EmpCodigo);
+                        TextBox2.Text = Principal.funcion.Descripcion_Tabla("NUMCLIENTE", "CLIENTES", "CODCLIENTE", Conversions.ToString(CodClienteGeneral), Conversions.ToString(Principal.EmpCodigo));
                         TextBox9.Focus();
                     }
                     else
@@ -552,14 +552,14 @@ namespace Stock
                 if ((TextBox2.Text ?? "") != "")
                 {
                     TextBox11.Text = Conversions.ToString(Principal.funcion.Validar_Tabla("CODTIPOCLIENTE", "CLIENTES", "NUMCLIENTE", TextBox2.Text.Trim(), Conversions.ToString(Principal.EmpCodigo)));
-                    LimiteCredito = Conversions.ToDecimal(Principal.funcion.Descripcion_Tabla("'') AS NADA,ISNULL(LIMCREDITO,0", "CLIENTES", "NUMCLIENTE", TextBox2.Text.Trim(), Principal.EmpCodigo));
+                    LimiteCredito = Conversions.ToDecimal(Principal.funcion.Descripcion_Tabla("'') AS NADA,ISNULL(LIMCREDITO,0", "CLIENTES", "NUMCLIENTE", TextBox2.Text.Trim(), Conversions.ToString(Principal.EmpCodigo)));
                     // Dias de Vencimiento
                     diasVencimiento = Conversions.ToInteger(Principal.funcion.Validar_Tabla("DIASVENCIMIENTO", "CLIENTES", "NUMCLIENTE", TextBox2.Text.Trim(), Conversions.ToString(Principal.EmpCodigo)));
                     if (diasVencimiento == 0)
                         diasVencimiento = 30;
-                    TextBox18.Text = Principal.funcion.Descripcion_Tabla("DIRENVIO", "CLIENTES", "NUMCLIENTE", TextBox2.Text, Principal.EmpCodigo);
+                    TextBox18.Text = Principal.funcion.Descripcion_Tabla("DIRENVIO", "CLIENTES", "NUMCLIENTE", TextBox2.Text, Conversions.ToString(Principal.EmpCodigo));
                     // clienteExento
-                    ClienteExento = Conversions.ToInteger(Principal.funcion.Descripcion_Tabla("CLIENTEEXENTO", "CLIENTES", "NUMCLIENTE", TextBox2.Text.Trim(), Principal.EmpCodigo));
+                    ClienteExento = Conversions.ToInteger(Principal.funcion.Descripcion_Tabla("CLIENTEEXENTO", "CLIENTES", "NUMCLIENTE", TextBox2.Text.Trim(), Conversions.ToString(Principal.EmpCodigo)));
                 }
             }
         }
@@ -656,7 +656,7 @@ namespace Stock
 
                     try
                     {
-                        Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("CODSUCURSAL = ", TextBox17.Tag), " AND CODCOMPROBANTE = "), codcompro), " AND IP")), Principal.IpMaquina, Principal.EmpCodigo);
+                        Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("CODSUCURSAL = ", TextBox17.Tag), " AND CODCOMPROBANTE = "), codcompro), " AND IP")), Principal.IpMaquina, Conversions.ToString(Principal.EmpCodigo));
                     }
                     catch (Exception)
                     {
@@ -703,8 +703,8 @@ namespace Stock
                 {
                     long cant;
                     string aux;
-                    aux = Principal.funcion.Descripcion_Tabla("CONTROLTIMBRADO", "TIPOCOMPROBANTE", " CODCOMPROBANTE ", Conversions.ToString(TextBox3.Tag), Principal.EmpCodigo);
-                    tim = Principal.funcion.Descripcion_Tabla("NROTIMBRADO", "RANGOVENDEDOR", Conversions.ToString((object)(" CODVENDEDOR = " + Conversions.ToString(TextBox7.Tag) + "AND CODCOMPROBANTE ")), Conversions.ToString(TextBox3.Tag), Principal.EmpCodigo);
+                    aux = Principal.funcion.Descripcion_Tabla("CONTROLTIMBRADO", "TIPOCOMPROBANTE", " CODCOMPROBANTE ", Conversions.ToString(TextBox3.Tag), Conversions.ToString(Principal.EmpCodigo));
+                    tim = Principal.funcion.Descripcion_Tabla("NROTIMBRADO", "RANGOVENDEDOR", Conversions.ToString((object)(" CODVENDEDOR = " + Conversions.ToString(TextBox7.Tag) + "AND CODCOMPROBANTE ")), Conversions.ToString(TextBox3.Tag), Conversions.ToString(Principal.EmpCodigo));
                     Label87.Text = "Timbrado: " + tim.Trim();
                     Label87.Font = new Font("Microsoft Sans Serif", Conversions.ToSingle(10.6f), FontStyle.Bold);
                     Label87.ForeColor = Color.Black;
@@ -759,7 +759,7 @@ namespace Stock
                     }
                     else
                     {
-                        Label21.Text = Principal.funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "NUMMONEDA", TextBox6.Text, Principal.EmpCodigo);
+                        Label21.Text = Principal.funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "NUMMONEDA", TextBox6.Text, Conversions.ToString(Principal.EmpCodigo));
                         MonedaCotizacion();
                     }
                 }
@@ -801,8 +801,8 @@ namespace Stock
             try
             {
                 TextBox6.Text = "DL";
-                TextBox6.Tag = Principal.funcion.Descripcion_Tabla("CODMONEDA", "MONEDA", "NUMMONEDA", TextBox6.Text.Trim(), Principal.EmpCodigo);
-                Label21.Text = Principal.funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "NUMMONEDA", TextBox6.Text.Trim(), Principal.EmpCodigo);
+                TextBox6.Tag = Principal.funcion.Descripcion_Tabla("CODMONEDA", "MONEDA", "NUMMONEDA", TextBox6.Text.Trim(), Conversions.ToString(Principal.EmpCodigo));
+                Label21.Text = Principal.funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "NUMMONEDA", TextBox6.Text.Trim(), Conversions.ToString(Principal.EmpCodigo));
                 codmoneda = Conversions.ToLong(TextBox6.Tag);
                 DecimalCotizacion();
                 DecimalMoneda();

@@ -293,7 +293,7 @@ namespace Stock
 					TextBox17.Focus();
 					return;
 				}
-				validez = Principal.funcion.Descripcion_Tabla("convert(varchar,ISNULL(FECHAVALIDEZ,''),103)", "RANGOVENDEDOR", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(" CODCOMPROBANTE = ", TextBox3.Tag), " AND CODVENDEDOR")), Conversions.ToString(TextBox7.Tag), Principal.EmpCodigo);
+				validez = Principal.funcion.Descripcion_Tabla("convert(varchar,ISNULL(FECHAVALIDEZ,''),103)", "RANGOVENDEDOR", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(" CODCOMPROBANTE = ", TextBox3.Tag), " AND CODVENDEDOR")), Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo));
 				if (Operators.CompareString(validez, "0", false) != 0)
 				{
 					Principal.FechaValidez = Conversions.ToString(Conversions.ToDate(validez));
@@ -540,7 +540,7 @@ namespace Stock
 						Label29.Text = MdBuscador.Campo_descripcion_tablas;
 					}
 
-					NROCEL = Principal.funcion.Descripcion_Tabla("CODVENDEDOR", "VENDEDOR", "NROCELULAR", Conversions.ToString(TextBox7.Tag), Principal.EmpCodigo);
+					NROCEL = Principal.funcion.Descripcion_Tabla("CODVENDEDOR", "VENDEDOR", "NROCELULAR", Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo));
 					e.Handled = true;
 				}
 
@@ -572,7 +572,7 @@ namespace Stock
 			validar = Principal.funcion.validacion_codigo_tabla_dependiente(ref cmdGrabar, ref TextBox7, ref Label29, "CODVENDEDOR", "VENDEDOR", "DESVENDEDOR", "NUMVENDEDOR", Conversions.ToString(Principal.EmpCodigo));
 			Mensajes(validar);
 			
-			validezRango = Principal.funcion.Descripcion_Tabla("convert(varchar,ISNULL(FECHAVALIDEZ,''),103)", "RANGOVENDEDOR", " CODCOMPROBANTE = " + Conversions.ToString(codcompro) + " AND CODVENDEDOR", Conversions.ToString(TextBox7.Tag), Principal.EmpCodigo);
+			validezRango = Principal.funcion.Descripcion_Tabla("convert(varchar,ISNULL(FECHAVALIDEZ,''),103)", "RANGOVENDEDOR", " CODCOMPROBANTE = " + Conversions.ToString(codcompro) + " AND CODVENDEDOR", Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo));
 			// Elsewhere a lookup result of "0" means no row or no value was found. Here it is
 			// treated as a missing stamp expiry.
 			if (Operators.CompareString(validezRango, "0", false) != 0)
@@ -584,14 +584,14 @@ namespace Stock
 				if (!(DateTime.Compare(Conversions.ToDate(Principal.FechaValidez), d) < 0))
 				{
 					long numsucursal;
-					numsucursal = Conversions.ToLong(Principal.funcion.Descripcion_Tabla("CODSUCURSALPERTENECE", "VENDEDOR", "CODVENDEDOR", Conversions.ToString(TextBox7.Tag), Principal.EmpCodigo));
+					numsucursal = Conversions.ToLong(Principal.funcion.Descripcion_Tabla("CODSUCURSALPERTENECE", "VENDEDOR", "CODVENDEDOR", Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo)));
 					
 					// The seller must belong to the branch chosen in TextBox17. Otherwise the
 					// seller text is cleared and focus goes back to the first empty field.
 					if (Operators.ConditionalCompareObjectEqual(numsucursal, TextBox17.Tag, false))
 					{
 						TextBox35.Tag = Principal.funcion.Validar_Tabla("CODSUCURSALPRODUCTO", "VENDEDOR", "CODVENDEDOR", Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo));
-						TextBox35.Text = Principal.funcion.Descripcion_Tabla("NUMSUCURSAL", "SUCURSAL", "CODSUCURSAL", Conversions.ToString(TextBox35.Tag), Principal.EmpCodigo);
+						TextBox35.Text = Principal.funcion.Descripcion_Tabla("NUMSUCURSAL", "SUCURSAL", "CODSUCURSAL", Conversions.ToString(TextBox35.Tag), Conversions.ToString(Principal.EmpCodigo));
 						
 						if (cmdGrabar.Enabled & !TextBox7.ReadOnly)
 						{
@@ -602,7 +602,7 @@ namespace Stock
 								try
 								{
 									if (Principal.funcion.Validar_Tabla_cod_string("ULTIMO", "RANGOVENDEDOR", "CODCOMPROBANTE = " + Conversions.ToString(codcompro) + " AND CODVENDEDOR", Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo)))
-										TextBox4.Text = Principal.funcion.Descripcion_Tabla("ULTIMO", "RANGOVENDEDOR", " CODCOMPROBANTE = " + Conversions.ToString(codcompro) + " AND CODVENDEDOR", Conversions.ToString(TextBox7.Tag), Principal.EmpCodigo);
+										TextBox4.Text = Principal.funcion.Descripcion_Tabla("ULTIMO", "RANGOVENDEDOR", " CODCOMPROBANTE = " + Conversions.ToString(codcompro) + " AND CODVENDEDOR", Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo));
 									else
 										TextBox4.Text = "";
 
@@ -639,7 +639,7 @@ namespace Stock
 												}
 											}
 											this.Sucursal = SUC;
-											PTO_E = Principal.funcion.Descripcion_Tabla("PUNTOEXPEDISION", "RANGOVENDEDOR", "CODCOMPROBANTE = " + Conversions.ToString(codcompro) + " AND CODVENDEDOR", Conversions.ToString(TextBox7.Tag), Principal.EmpCodigo);
+											PTO_E = Principal.funcion.Descripcion_Tabla("PUNTOEXPEDISION", "RANGOVENDEDOR", "CODCOMPROBANTE = " + Conversions.ToString(codcompro) + " AND CODVENDEDOR", Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo));
 											if (PTO_E.Trim().Length < 3)
 											{
 												long From;
@@ -661,8 +661,8 @@ namespace Stock
 												}
 											}
 											Label61.Text = SUC + PTO_E + X;
-											Principal.NroTimbrado = Principal.funcion.Descripcion_Tabla("NROTIMBRADO", "RANGOVENDEDOR", "CODCOMPROBANTE = " + Conversions.ToString(codcompro) + " AND CODVENDEDOR", Conversions.ToString(TextBox7.Tag), Principal.EmpCodigo);
-											Principal.FechaValidez = Principal.funcion.Descripcion_Tabla("convert(varchar,FECHAVALIDEZ,103)", "RANGOVENDEDOR", "CODCOMPROBANTE = " + Conversions.ToString(codcompro) + " AND CODVENDEDOR", Conversions.ToString(TextBox7.Tag), Principal.EmpCodigo);
+											Principal.NroTimbrado = Principal.funcion.Descripcion_Tabla("NROTIMBRADO", "RANGOVENDEDOR", "CODCOMPROBANTE = " + Conversions.ToString(codcompro) + " AND CODVENDEDOR", Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo));
+											Principal.FechaValidez = Principal.funcion.Descripcion_Tabla("convert(varchar,FECHAVALIDEZ,103)", "RANGOVENDEDOR", "CODCOMPROBANTE = " + Conversions.ToString(codcompro) + " AND CODVENDEDOR", Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo));
 										}
 										else
 										{

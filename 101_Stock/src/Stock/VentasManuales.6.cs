@@ -234,7 +234,7 @@ namespace Stock
                     // Si aun no existe configurada continua el ingreso
                     if (Interaction.MsgBox("Ingrese un nombre de impresora... Seleccione OK para imprimir", (MsgBoxStyle)((long)MsgBoxStyle.OkCancel + (long)MsgBoxStyle.Critical), "Impresión de Comprobante") == MsgBoxResult.Ok)
                     {
-                        Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Convert.ToString("CODSUCURSAL = " + TextBox17.Tag + " AND CODCOMPROBANTE = " + TextBox3.Tag + " AND IP"), Principal.IpMaquina, Principal.EmpCodigo);
+                        Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Convert.ToString("CODSUCURSAL = " + TextBox17.Tag + " AND CODCOMPROBANTE = " + TextBox3.Tag + " AND IP"), Principal.IpMaquina, Conversions.ToString(Principal.EmpCodigo));
                         var pd = new System.Drawing.Printing.PrintDocument();
                         pd.PrinterSettings.PrinterName = Principal.nomImpresora; // Name of the Printer
                                                                                  // Validamos que la impresora especificada sea válida
@@ -314,7 +314,7 @@ namespace Stock
                     // Si aun no existe configurada continua el ingreso
                     if (Interaction.MsgBox("Ingrese un nombre de impresora... Seleccione OK para imprimir", (MsgBoxStyle)((long)MsgBoxStyle.OkCancel + (long)MsgBoxStyle.Critical), "Impresión de Comprobante") == MsgBoxResult.Ok)
                     {
-                        Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Convert.ToString("CODSUCURSAL = " + TextBox17.Tag + " AND CODCOMPROBANTE = " + TextBox3.Tag + " AND IP"), Principal.IpMaquina, Principal.EmpCodigo);
+                        Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Convert.ToString("CODSUCURSAL = " + TextBox17.Tag + " AND CODCOMPROBANTE = " + TextBox3.Tag + " AND IP"), Principal.IpMaquina, Conversions.ToString(Principal.EmpCodigo));
                         var pd = new System.Drawing.Printing.PrintDocument();
                         pd.PrinterSettings.PrinterName = Principal.nomImpresora; // Name of the Printer
                                                                                  // Validamos que la impresora especificada sea válida
@@ -424,7 +424,7 @@ namespace Stock
                     // Si aun no existe configurada continua el ingreso
                     if (Interaction.MsgBox("Ingrese un nombre de impresora... Seleccione OK para imprimir", (MsgBoxStyle)((long)MsgBoxStyle.OkCancel + (long)MsgBoxStyle.Critical), "Impresión de Comprobante") == MsgBoxResult.Ok)
                     {
-                        Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Convert.ToString("CODSUCURSAL = " + TextBox17.Tag + " AND CODCOMPROBANTE = " + TextBox3.Tag + " AND IP"), Principal.IpMaquina, Principal.EmpCodigo);
+                        Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Convert.ToString("CODSUCURSAL = " + TextBox17.Tag + " AND CODCOMPROBANTE = " + TextBox3.Tag + " AND IP"), Principal.IpMaquina, Conversions.ToString(Principal.EmpCodigo));
                         var pd = new System.Drawing.Printing.PrintDocument();
                         pd.PrinterSettings.PrinterName = Principal.nomImpresora; // Name of the Printer
                                                                                  // Validamos que la impresora especificada sea válida

@@ -100,7 +100,7 @@ namespace Stock{
 			}
 
 			private void DecimalMonedaCobro() {
-				decimales = Conversions.ToInteger(Principal.funcion.Descripcion_Tabla("DECIMALES", "MONEDA", "NUMMONEDA", this.Moneda, Principal.EmpCodigo));
+				decimales = Conversions.ToInteger(Principal.funcion.Descripcion_Tabla("DECIMALES", "MONEDA", "NUMMONEDA", this.Moneda, Conversions.ToString(Principal.EmpCodigo)));
 				if (decimales == 0) {
 					canDecimalesFormaCobro = 0;
 				}
@@ -211,7 +211,7 @@ namespace Stock{
 				MakeTableFormaCobro();
 				dtFormaCobro.Rows.Clear();
 
-				System.Data.SqlClient.SqlDataReader sqlReader = sentVentas.DsRecorrerFormasCobro(Principal.funcion.Validar_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " + Conversions.ToString(Conversion.Val(TextBox1.Text)) + " --", Conversions.ToString(Conversion.Val(TextBox1.Text)), Conversions.ToString(Principal.EmpCodigo)));
+				System.Data.SqlClient.SqlDataReader sqlReader = sentVentasPunto.DsRecorrerFormasCobro(Principal.funcion.Validar_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " + Conversions.ToString(Conversion.Val(TextBox1.Text)) + " --", Conversions.ToString(Conversion.Val(TextBox1.Text)), Conversions.ToString(Principal.EmpCodigo)));
 				try{
 				importeIngresado = 0;
 

@@ -110,9 +110,9 @@ namespace Stock
             DesHabilitarShow();
             HabilitarPaneles();
             CmdImprimir.Enabled = false;
-            TextBox17.Text = Principal.funcion.Descripcion_Tabla("NUMSUCURSAL", "SUCURSAL", "CODSUCURSAL", Conversions.ToString(Principal.SucCodigo), Principal.EmpCodigo);
+            TextBox17.Text = Principal.funcion.Descripcion_Tabla("NUMSUCURSAL", "SUCURSAL", "CODSUCURSAL", Conversions.ToString(Principal.SucCodigo), Conversions.ToString(Principal.EmpCodigo));
             TextBox17.Tag = Principal.SucCodigo;
-            Label31.Text = Principal.funcion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", Conversions.ToString(Principal.SucCodigo), Principal.EmpCodigo);
+            Label31.Text = Principal.funcion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", Conversions.ToString(Principal.SucCodigo), Conversions.ToString(Principal.EmpCodigo));
             string UsuNivelEmpleado;
             if (Principal.UsuNivel == 1)
                 UsuNivelEmpleado = "Administrador";
@@ -120,7 +120,7 @@ namespace Stock
                 UsuNivelEmpleado = "Supervisor";
             else
                 UsuNivelEmpleado = "Operador";
-            TextBox41.Text = Principal.funcion.Descripcion_Tabla("DESUSUARIO", "USUARIO", "CODUSUARIO", Conversions.ToString(Principal.UsuCodigo), Principal.EmpCodigo) + " - " + new string(UsuNivelEmpleado.ToCharArray());
+            TextBox41.Text = Principal.funcion.Descripcion_Tabla("DESUSUARIO", "USUARIO", "CODUSUARIO", Conversions.ToString(Principal.UsuCodigo), Conversions.ToString(Principal.EmpCodigo)) + " - " + new string(UsuNivelEmpleado.ToCharArray());
             // The sales configuration is loaded before MODIFICAPRECIO, CALCIVA and CALCDESC are
             // read below, so those flags reflect the current settings.
             Principal.CargarVentasConfig();
@@ -222,7 +222,7 @@ namespace Stock
             // The key column text embeds the receipt code, so the lookup filters by CODCOMPROBANTE
             // and CODVENDEDOR together. ISNULL turns a missing date into an empty string, and
             // style 103 formats it as dd/mm/yyyy.
-            validez = Principal.funcion.Descripcion_Tabla("convert(varchar,ISNULL(FECHAVALIDEZ,''),103)", "RANGOVENDEDOR", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(" CODCOMPROBANTE = ", TextBox3.Tag), " AND CODVENDEDOR")), Conversions.ToString(TextBox7.Tag), Principal.EmpCodigo);
+            validez = Principal.funcion.Descripcion_Tabla("convert(varchar,ISNULL(FECHAVALIDEZ,''),103)", "RANGOVENDEDOR", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(" CODCOMPROBANTE = ", TextBox3.Tag), " AND CODVENDEDOR")), Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo));
             // A result of "0" is treated as no validity date for this seller.
             if (Operators.CompareString(validez, "0", false) != 0)
             {
@@ -286,7 +286,7 @@ namespace Stock
                 {
                     DeshabilitarBotones();
                     Panel2.Enabled = false;
-                    TextBox23.Text = Principal.funcion.Descripcion_Tabla("NUMFORCOBRO", "TIPOFORMACOBRO", "PRIORIDAD", Conversions.ToString(1), Principal.EmpCodigo);
+                    TextBox23.Text = Principal.funcion.Descripcion_Tabla("NUMFORCOBRO", "TIPOFORMACOBRO", "PRIORIDAD", Conversions.ToString(1), Conversions.ToString(Principal.EmpCodigo));
                     Panel3.Visible = true;
                     cmdAceptaFormaCobro.Enabled = true;
                     // Panel3 was made visible just above, so this branch always hides the edit
