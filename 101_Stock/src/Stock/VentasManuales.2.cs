@@ -313,7 +313,7 @@ namespace Stock
 			try
 			{
 				var codcomprobante = Conversions.ToString(Principal.funcion.codcomprobante(Conversions.ToInteger(COMPROBANTE)));
-				IMPRESORA = Principal.funcion.ExecuteScalar("SELECT IMPRESORA FROM DETPC WHERE CODCOMPROBANTE = " + codcomprobante);
+				IMPRESORA = Conversions.ToString(Principal.funcion.ExecuteScalar("SELECT IMPRESORA FROM DETPC WHERE CODCOMPROBANTE = " + codcomprobante));
 			}
 			catch (Exception ex)
 			{

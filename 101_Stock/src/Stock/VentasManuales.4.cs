@@ -540,7 +540,7 @@ namespace Stock
                 TextBox codigo = TextBox2;
                 Label descripcion = Label19;
 
-                string envio = withBlock.validacion_codigo_tabla_dependiente(ref grabar, ref codigo, ref descripcion, "CODCLIENTE", "CLIENTES", "RTRIM(APELLIDO)+' '+RTRIM(NOMBRE)", "NUMCLIENTE", Conversions.ToString(Principal.EmpCodigo));
+                string envio = withBlock.validacion_codigo_tabla_dependiente(grabar, codigo, descripcion, "CODCLIENTE", "CLIENTES", "RTRIM(APELLIDO)+' '+RTRIM(NOMBRE)", "NUMCLIENTE", Principal.EmpCodigo);
                 Label19 = descripcion;
                 TextBox2 = codigo;
                 cmdGrabar = grabar;
@@ -573,7 +573,7 @@ namespace Stock
                 Button grabar = cmdGrabar;
                 TextBox codigo = TextBox3;
                 Label descripcion = Label20;
-                aux = withBlock.validacion_codigo_tabla_dependiente(ref grabar, ref codigo, ref descripcion, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", Conversions.ToString(Principal.EmpCodigo));
+                aux = withBlock.validacion_codigo_tabla_dependiente(grabar, codigo, descripcion, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", Principal.EmpCodigo);
                 Label20 = descripcion;
                 TextBox3 = codigo;
                 cmdGrabar = grabar;

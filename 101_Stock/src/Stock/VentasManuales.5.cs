@@ -569,7 +569,7 @@ namespace Stock
 			string validar, validezRango;
 			DateTime d;
 			
-			validar = Principal.funcion.validacion_codigo_tabla_dependiente(ref cmdGrabar, ref TextBox7, ref Label29, "CODVENDEDOR", "VENDEDOR", "DESVENDEDOR", "NUMVENDEDOR", Conversions.ToString(Principal.EmpCodigo));
+			validar = Principal.funcion.validacion_codigo_tabla_dependiente(cmdGrabar, TextBox7, Label29, "CODVENDEDOR", "VENDEDOR", "DESVENDEDOR", "NUMVENDEDOR", Principal.EmpCodigo);
 			Mensajes(validar);
 			
 			validezRango = Principal.funcion.Descripcion_Tabla("convert(varchar,ISNULL(FECHAVALIDEZ,''),103)", "RANGOVENDEDOR", " CODCOMPROBANTE = " + Conversions.ToString(codcompro) + " AND CODVENDEDOR", Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo));

@@ -358,8 +358,15 @@ public partial class VentasManuales
     /// <summary>A payment grid's style: the line hidden, then its columns (field, title, width).</summary>
     private static void EstiloCobro(DataGrid grilla, string tabla, params (string campo, string titulo, int ancho)[] columnas)
     {
-        DataGridTableStyle estilo = new DataGridTableStyle { MappingName = tabla, AlternatingBackColor = System.Drawing.Color.LightGray, SelectionBackColor = System.Drawing.Color.PaleGreen };
-        estilo.GridColumnStyles.Add(new DataGridTextBoxColumn { MappingName = "Linea", HeaderText = "Linea", Width = 0 });
+        var todas = new System.Collections.Generic.List<(string, string, int)> { ("Linea", "Linea", 0) };
+        todas.AddRange(columnas);
+        Estilo(grilla, tabla, todas.ToArray());
+    }
+
+    /// <summary>A read-only grid's style: its columns (field, title, width), alternate rows grey, the selection green.</summary>
+    private static void Estilo(DataGrid grilla, string tabla, params (string campo, string titulo, int ancho)[] columnas)
+    {
+        DataGridTableStyle estilo = new DataGridTableStyle { MappingName = tabla, AlternatingBackColor = System.Drawing.Color.LightGray, SelectionBackColor = System.Drawing.Color.PaleGreen, AllowSorting = false };
         foreach (var (campo, titulo, ancho) in columnas)
             estilo.GridColumnStyles.Add(new DataGridTextBoxColumn { MappingName = campo, HeaderText = titulo, Width = ancho });
         grilla.ReadOnly = true;
@@ -592,5 +599,739 @@ public partial class VentasManuales
             estilo();
             MostrarDataGridCaja();
         }
+    }
+
+    DataTable detRango = new DataTable();
+    DataTable detRemision = new DataTable("detRemision");
+    DataSet myDataSet2 = new DataSet();
+    decimal precioventalista;
+    decimal PrecioSinIva;
+    decimal contador;
+    int cuentacuota;
+    int Linea_3;
+    int Linea_6;
+    int Linea_7;
+    string fechaPV;
+    System.Collections.ArrayList VectorProductoCodigo = new System.Collections.ArrayList();
+    System.Collections.ArrayList VectorProductoBarra = new System.Collections.ArrayList();
+    System.Collections.ArrayList VectorProductoCantidad = new System.Collections.ArrayList();
+
+    private void LimpiarDatabinds() => Pantallas.SinEnlaces(this, false);
+
+    private void LimpiarDatabindsMoneda() => Pantallas.SinEnlaces(this, true);
+
+    /// <summary>The sale's screen emptied for another: its boxes, tables and grids, panels, rates and state, the payment and units tables made anew.</summary>
+    public void limpiar()
+    {
+        limpiarDetalle();
+        actualizaDetalle = true;
+        MostrarPanel = false;
+        YaMostroPrimerPanel = false;
+        CondicionGrabar = false;
+        Fecha1.ResetText();
+        Fecha1.Refresh();
+        foreach (Control c in new Control[] { TextBox1, TextBox2, TextBox3, TextBox4, TextBox6, TextBox7, TextBox11, TextBox12, TextBox14, TextBox15, TextBox16, TextBox17, TextBox18,
+            TextBox23, TextBox24, TextBox30, TextBox27, TextBox29, TextBox26, TextBox28, TextBox32, TextBox31, TextBox33, TextBox34, TxtMoneda34, CodigoLinea, TextBox5, TextBox20,
+            TextBox21, TextBox19, TextBox37, TextBox41, TextBox42, TextBox22, TextBox25, Label19, Label20, Label21, Label29, Label31, Label48, Label45, Label55, Label51, Label56, Label61, Label86,
+            TxtMoneda1, TxtMoneda2, TxtMoneda7, TxtMoneda8, TxtMoneda9, TxtMoneda10, TxtMoneda11, TxtMoneda12, TxtMoneda13, TxtMoneda14, TxtMoneda15, TxtMoneda16, TxtMoneda17,
+            TxtMoneda18, TxtMoneda26, TxtMoneda28, TxtMoneda29, TxtMoneda30, TxtMoneda31, TxtMoneda32 })
+            c.Text = "";
+        Pantallas.Vaciar(TextBox39, TextBox40);
+        foreach (Control c in new Control[] { TextBox13, TextBox8, TxtMoneda19, TxtMoneda20, TxtMoneda21, TxtMoneda22, TxtMoneda23, TxtMoneda25, TxtMoneda27, Label37 })
+            c.Text = "0";
+        TextBox34.Enabled = true;
+        TextBox35.Enabled = true;
+        TextBox4.Visible = false;
+        CmdImprimir.Enabled = true;
+        foreach (DataGrid grilla in new[] { dgtarjetas, dgDetalle, DgCuotas, dgTpy, dgRangosGenerados, dgDsn, dgEsn, dgSimcard })
+        {
+            grilla.TableStyles.Clear();
+            grilla.DataSource = null;
+        }
+        foreach (DataTable tabla in new[] { detTarjeta, detTpy, detRango, detDsn, detSimcard, detVentas, detCobranza, detRemision, dtFormaCobro, dtCheque, dtTarjeta, dtNotaCredito, dtRetencion })
+            tabla?.Rows.Clear();
+        Estado = 0;
+        NumericUpDown1.Value = 0m;
+        cuentacuota = 0;
+        rbCotizacion1Venta.Checked = true;
+        rbCotizacion2Venta.Checked = true;
+        RadioButton1.Checked = true;
+        cmdGrabar.Text = "";
+        GroupBox2.Enabled = true;
+        GroupBox7.Enabled = true;
+        TextBox6.Enabled = true;
+        foreach (Panel panel in new[] { Panel1, Panel3, Panel4, Panel5, Panel6, Panel7, Panel8, Panel9, Panel10, Panel11, Panel12 })
+            panel.Visible = false;
+        MostrarPaneles = true;
+        cotizacion1.Text = "0";
+        cotizacion2.Text = "0";
+        importeFormaCobro.Text = "0";
+        importeAuxiliar = 0m;
+        importeIngresado = 0m;
+        importeTotal = 0m;
+        vuelto = 0m;
+        CargarFormaPago = 3;
+        EstadoDetalle = EstadoDetalle2 = EstadoDetalle3 = EstadoDetalle6 = EstadoDetalle7 = 0;
+        MakeTableFormaCobro();
+        MakeTableCheque();
+        MakeTableTarjeta();
+        MakeTableNotaCredito();
+        MakeTableRetencion();
+        MakeTableTpy();
+        MakeTableTarjetas();
+        MakeTableDsn();
+        MakeTableSimcard();
+        TipoImpresion = "Ticket";
+        CantidadAux = 0m;
+        VectorProductoCodigo.Clear();
+        VectorProductoBarra.Clear();
+        VectorProductoCantidad.Clear();
+        DesBloquearControles();
+        ASR = 0;
+        TextBox35.ReadOnly = true;
+    }
+
+    private void AsignarDataBinds()
+    {
+        LimpiarDatabinds();
+        LimpiarDatabindsMoneda();
+        TextBox1.DataBindings.Add(new Binding("Text", dtCodigo, "CODVENTA"));
+        if (TextBox1.Text.Trim().Length == 0)
+            return;
+        AsignarDataBindsBuscar(Conversions.ToLong(TextBox1.Text.Trim()));
+    }
+
+    /// <summary>
+    /// The sale in TextBox1 shown: its header bound and read into the boxes, its timbrado, lines,
+    /// instalments (a credit sale where it has some), default VAT, collection (payments, cheques,
+    /// cards, credit notes), the change, and the units it sold.
+    /// </summary>
+    private void AsignarDataBindsBuscar(long parametro_busqueda)
+    {
+        LimpiarDatabinds();
+        LimpiarDatabindsMoneda();
+        DataTable dtDescripcion = sentVentas.DsRecorrerDescripcion(Conversions.ToLong(Conversion.Val(TextBox1.Text.Trim())));
+        foreach (var (caja, propiedad, campo) in new (Control, string, string)[] {
+            (TextBox2, "Text", "NUMCLIENTE"), (TextBox2, "Tag", "CODCLIENTE"), (Label19, "Text", "NOMBRECLIENTE"), (TextBox3, "Text", "NUMTIPOCOMPRO"), (TextBox3, "Tag", "CODCOMPROBANTE"),
+            (Label20, "Text", "DESCOMPROBANTE"), (TextBox4, "Text", "NUMVENTATIMBRADO"), (Label61, "Text", "NUMVENTA"), (Fecha1, "Text", "FECHAVENTA"), (TextBox6, "Text", "NUMMONEDA"),
+            (TextBox6, "Tag", "CODMONEDA"), (Label21, "Text", "DESMONEDA") })
+            caja.DataBindings.Add(new Binding(propiedad, dtDescripcion, campo));
+        DecimalMoneda();
+        DecimalCotizacion();
+        foreach (var (caja, propiedad, campo) in new (Control, string, string)[] {
+            (TextBox7, "Tag", "CODVENDEDOR"), (TextBox7, "Text", "NUMVENDEDOR"), (Label29, "Text", "DESVENDEDOR"), (TextBox8, "Text", "ESTADO"), (TxtMoneda1, "Text", "COTIZACION1"),
+            (TxtMoneda2, "Text", "COTIZACION2"), (TxtMoneda7, "Text", "TOTALEXENTA"), (TxtMoneda8, "Text", "TOTALGRAVADA"), (TxtMoneda10, "Text", "TOTALDESCUENTO"),
+            (TxtMoneda11, "Text", "TOTALIVA"), (TextBox11, "Text", "TIPOVENTA"), (TextBox13, "Text", "MODALIDADPAGO"), (TxtMoneda17, "Text", "PORCENTAJEDESCUENTO"),
+            (TxtMoneda25, "Text", "IMPORTECOBRO"), (TxtMoneda27, "Text", "VUELTO"), (TextBox17, "Text", "NUMSUCURSAL"), (TextBox17, "Tag", "CODSUCURSAL"),
+            (Label31, "Text", "DESSUCURSAL"), (TextBox18, "Text", "DIRENVIO"), (TextBox41, "Text", "DESUSUARIO") })
+            caja.DataBindings.Add(new Binding(propiedad, dtDescripcion, campo));
+        TextBox42.Text = Label61.Text;
+        string condicion = "CODCOMPROBANTE = " + Conversions.ToString(TextBox3.Tag) + " AND CODVENDEDOR";
+        Principal.NroTimbrado = Principal.funcion.Descripcion_Tabla("NROTIMBRADO", "RANGOVENDEDOR", condicion, Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo));
+        Principal.FechaValidez = Principal.funcion.Descripcion_Tabla("FECHAVALIDEZ", "RANGOVENDEDOR", condicion, Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo));
+        TextBox4.Visible = true;
+        TextBox42.Visible = false;
+        LimpiarDatabinds();
+        LimpiarDatabindsMoneda();
+        foreach (TxtMoneda.TxtMoneda importe in new[] { TxtMoneda1, TxtMoneda2, TxtMoneda7, TxtMoneda8, TxtMoneda9, TxtMoneda10, TxtMoneda11, TxtMoneda12, TxtMoneda17, TxtMoneda25, TxtMoneda27 })
+            importe.TextoSQL(importe.Text);
+        if (actualizaDetalle)
+            CargarDetalle();
+        cuentacuota = 0;
+        CargaFacturaCobrar();
+        RadioButton1.Checked = cuentacuota == 0;
+        RadioButton2.Checked = cuentacuota > 0;
+        if (Conversions.ToDouble(Principal.CALCIVA) == 1.0)
+            IvaPredeterminado();
+        CargarFormaCobro();
+        CargarCheque();
+        CargarTarjeta();
+        CargarNotaCredito();
+        CalcularVuelto();
+        MakeTableTpy();
+        MakeTableTarjetas();
+        MakeTableDsn();
+        MakeTableSimcard();
+        CargarRangoGenerados();
+        CargarDsnBinds();
+        CargarSimCardBinds();
+        Panel2.Enabled = true;
+    }
+
+    /// <summary>The sale's lines read back into detVentas, each through the line's boxes as it was entered.</summary>
+    public void CargarDetalle()
+    {
+        limpiarDetalle();
+        System.Data.SqlClient.SqlDataReader dr = sentVentas.drDetalle(Conversions.ToLong(Conversion.Val(TextBox1.Text)));
+        MakeTable();
+        try
+        {
+            while (dr.Read())
+            {
+                TextBox9.Text = Conversions.ToString(dr["CODIGOBARRA"]);
+                TextBox9.Tag = dr["CODPRODUCTO"];
+                TextBox10.Text = Conversions.ToString(dr["DESPRODUCTO"]);
+                TextBox10.Tag = dr["CODMONEDA"];
+                TextBox35.Tag = dr["CODSUCURSAL"];
+                TextBox35.Text = Conversions.ToString(dr["NUMSUCURSAL"]);
+                TextBox38.Text = Conversions.ToString(dr["NUMCELULAR"]);
+                ClienteExento = Conversions.ToInteger(dr["CLIENTEEXENTO"]);
+                CodigoLinea.Text = Conversions.ToString(dr["CODLINEA"]);
+                TextBox36.Tag = dr["CODPRIORIDAD"];
+                TextBox36.Text = Conversions.ToString(dr["NUMPRIORIDAD"]);
+                DecimalCotizacionProducto();
+                CotizacionMonedaProducto();
+                TxtMoneda3.TextoSQL(Conversions.ToString(dr["CANTIDADVENTA"]));
+                TxtMoneda4.TextoSQL(Conversions.ToString(dr["PRECIOVENTABRUTO"]));
+                decimal importe = Conversions.ToDecimal(TxtMoneda4.Text) * Conversions.ToDecimal(TxtMoneda3.Text);
+                bool gravada = Conversions.ToDecimal(dr["IVA"]) > 0m;
+                TxtMoneda5.TextoSQL(gravada ? "0" : Conversions.ToString(importe));
+                TxtMoneda6.TextoSQL(gravada ? Conversions.ToString(importe) : "0");
+                TxtMoneda5.TextoText(TxtMoneda5.Text);
+                TxtMoneda6.TextoText(TxtMoneda6.Text);
+                TxtMoneda20.TextoSQL(Conversions.ToString(dr["COHEFICIENTE"]));
+                TxtMoneda18.TextoSQL(Conversions.ToString(dr["COSTOULTIMO"]));
+                TxtMoneda19.TextoSQL(Conversions.ToString(dr["IVA"]));
+                TxtMoneda33.TextoSQL(Conversions.ToString(dr["DESC"]));
+                precioventalista = Conversions.ToDecimal(dr["PRECIOVENTALISTA"]);
+                TxtMoneda31.Text = Conversions.ToString(dr["COSTOPROMEDIO"]);
+                MakeDataSet();
+                limpiarDetalle();
+            }
+        }
+        finally
+        {
+            dr.Close();
+            MakeDataStyle();
+            MostrarLineas();
+        }
+        cmdModificar.Focus();
+    }
+
+    /// <summary>The lines' grid on its last line, or empty.</summary>
+    private void MostrarLineas()
+    {
+        if (detVentas.Rows.Count != 0)
+        {
+            dgDetalle.DataSource = detVentas;
+            dgDetalle.CurrentCell = new DataGridCell(detVentas.Rows.Count - 1, 0);
+        }
+        else
+        {
+            dgDetalle.TableStyles.Clear();
+            dgDetalle.DataSource = null;
+        }
+    }
+
+    /// <summary>The sale's instalments read back into detCobranza.</summary>
+    public void CargaFacturaCobrar()
+    {
+        myDataSet2 = new DataSet();
+        System.Data.SqlClient.SqlDataReader dr = sentVentas.drfaccob(Conversions.ToLong(Conversion.Val(TextBox1.Text)));
+        LimpiaFormaPago();
+        MakeTableFpago();
+        try
+        {
+            while (dr.Read())
+            {
+                TxtMoneda16.Text = Conversions.ToString(dr["cuota"]);
+                TxtMoneda13.Text = Conversions.ToString(dr["importe"]);
+                TextBox25.Text = Conversions.ToString(dr["vencimiento"]);
+                TxtMoneda13.TextoSQL(TxtMoneda13.Text);
+                cuentacuota++;
+                if (cuentacuota == 1)
+                    fechaPV = TextBox25.Text;
+                MakeDataSetCobranza();
+                LimpiaFormaPago();
+            }
+        }
+        finally
+        {
+            dr.Close();
+            MakeDataStyleCobranza();
+        }
+    }
+
+    private void MakeTableFpago()
+    {
+        detCobranza = new DataTable("detCobranza");
+        detCobranza.Columns.Add("Lin", typeof(long));
+        detCobranza.Columns.Add("Cuota", typeof(long));
+        detCobranza.Columns.Add("Importe", typeof(string));
+        detCobranza.Columns.Add("Vencimiento", typeof(string));
+    }
+
+    private void Limpiardetallepago()
+    {
+        TxtMoneda16.Text = "";
+        TxtMoneda13.Text = "";
+        TextBox25.Text = "";
+    }
+
+    /// <summary>The instalment in the boxes: over the one being changed, or as a new one.</summary>
+    private void MakeDataSetCobranza()
+    {
+        if (!myDataSet2.Tables.Contains("detCobranza"))
+            myDataSet2.Tables.Add(detCobranza);
+        DataRow cuota;
+        if (EstadoDetalle2 == 2)
+        {
+            cuota = detCobranza.Rows[Linea_2 - 1];
+            Linea_2 = 0;
+            EstadoDetalle2 = 0;
+        }
+        else
+        {
+            cuota = detCobranza.NewRow();
+            cuota["Lin"] = detCobranza.Rows.Count + 1;
+            detCobranza.Rows.Add(cuota);
+        }
+        cuota["Cuota"] = TxtMoneda16.Text;
+        cuota["Importe"] = TxtMoneda13.Text;
+        cuota["Vencimiento"] = TextBox25.Text;
+    }
+
+    private void MakeDataStyleCobranza() => Estilo(DgCuotas, "detCobranza", ("Lin", "Lin", 0), ("Cuota", "Cuota", 50), ("Importe", "Importe", 100), ("Vencimiento", "Vencimiento", 100));
+
+    /// <summary>
+    /// The credit sale's instalments: the total in NumericUpDown1's number of equal parts (one where
+    /// it is 0) from the first due date, frequencia days apart; the rounding's difference goes to the
+    /// last (over) or first (under) instalment.
+    /// </summary>
+    private void GeneraCuotas()
+    {
+        myDataSet2 = new DataSet();
+        MakeTableFpago();
+        Limpiardetallepago();
+        int cantcuotas = Convert.ToInt32(NumericUpDown1.Value);
+        DateTime vencim = Conversions.ToDate(TextBox22.Text);
+        Linea_2 = 0;
+        EstadoDetalle2 = 0;
+        decimal total = Conversions.ToDecimal(TxtMoneda12.Text);
+        decimal importe = cantcuotas == 0 ? total : Math.Round(total / cantcuotas, canDecimales);
+        decimal suma = 0m;
+        for (int i = cantcuotas == 0 ? 0 : 1; i <= cantcuotas; i++)
+        {
+            TxtMoneda16.Text = Conversions.ToString(i);
+            TxtMoneda13.TextoSQL(Conversions.ToString(importe));
+            TextBox25.Text = Conversions.ToString(vencim);
+            vencim = vencim.AddDays(Conversions.ToDouble(frecuencia));
+            suma += importe;
+            MakeDataSetCobranza();
+            Limpiardetallepago();
+        }
+        cuentacuota = cantcuotas == 0 ? 1 : cantcuotas;
+        if (suma > 0m && suma != total)
+        {
+            DataRow ajustada = detCobranza.Rows[suma > total ? cantcuotas - 1 : 0];
+            TxtMoneda13.TextoSQL(Conversions.ToString(Conversions.ToDecimal(ajustada["Importe"]) + total - suma));
+            ajustada["Importe"] = TxtMoneda13.Text;
+            suma = 0m;
+            for (int i = 0; i < cantcuotas; i++)
+                suma += Conversions.ToDecimal(detCobranza.Rows[i]["Importe"]);
+        }
+        MakeDataStyleCobranza();
+        DgCuotas.DataSource = myDataSet2.Tables["detCobranza"];
+        TxtMoneda14.TextoSQL(Conversions.ToString(suma));
+    }
+
+    DataTable detPrecio = new DataTable();
+    TxtMoneda.TxtMoneda txtPrecio = new TxtMoneda.TxtMoneda();
+
+    /// <summary>A table of the given name: its line (Lin, a number), then its columns as text.</summary>
+    private static DataTable TablaLineas(string nombre, params string[] columnas)
+    {
+        DataTable tabla = new DataTable(nombre);
+        tabla.Columns.Add("Lin", typeof(long));
+        foreach (string columna in columnas)
+            tabla.Columns.Add(columna, typeof(string));
+        return tabla;
+    }
+
+    private void MakeTableTpy() => detTpy = TablaLineas("Tpy", "CodTpy", "CodProducto", "NumTpy", "Cantidad");
+    private void MakeTableTarjetas() => detTarjeta = TablaLineas("Tarjeta", "CodProducto", "CodSucursal", "NumTpy", "Cantidad", "CantidadTotal", "DesdeCodigo", "HastaCodigo", "CuatroPrimero", "CuatroUltimo", "Anteriores", "Despues");
+    private void MakeTableDsn() => detDsn = TablaLineas("detDsn", "CodProducto", "CodDsn", "Descripcion", "ESN", "Cantidad", "CodSucursal");
+    private void MakeTableSimcard() => detSimcard = TablaLineas("SimCard", "CodSimcard", "CodProducto", "Descripcion", "NUMSIMCARD", "Cantidad", "NumTelefono", "CodSucursal");
+    private void MakeStyleTpy() => Estilo(dgTpy, "Tpy", ("Lin", "Línea", 50), ("CodTpy", "CodTpy", 90), ("CodProducto", "CodProducto", 90), ("NumTpy", "NumTpy", Width - 390), ("Cantidad", "Cantidad", 40));
+    private void MakeStyleDSN() => Estilo(dgDsn, "detDsn", ("Lin", "Línea", 50), ("CodProducto", "CodProducto", 0), ("Descripcion", "Descripcion", 0), ("ESN", "ESN", Width - 395), ("Cantidad", "Cantidad", 55));
+    private void MakeStyleESN() => Estilo(dgEsn, "detDsn", ("Lin", "Línea", 35), ("CodProducto", "CodProducto", 0), ("Descripcion", "Descripcion", 0), ("ESN", "ESN", Width - 530), ("Cantidad", "Cantidad", 0));
+    private void MakeStyleSimcard() => Estilo(dgSimcard, "SimCard", ("Lin", "Línea", 50), ("CodProducto", "CodProducto", 0), ("Descripcion", "Descripcion", 0), ("NUMSIMCARD", "Número", Width - 510), ("NumTelefono", "Telefono Nº", 105), ("Cantidad", "Cantidad", 55));
+    private void MakeStyleTarjetas() => Estilo(dgtarjetas, "Tarjeta", ("Lin", "Línea", 50), ("CodProducto", "CodProducto", 0), ("Descripcion", "Descripcion", 0), ("DesdeCodigo", "Desde", 95), ("HastaCodigo", "Hasta", 95), ("CantidadTotal", "Cantidad Total", 80), ("Cantidad", "Cantidad", Width - 755));
+    private void MakeStyleRangosGenerados() => Estilo(dgRangosGenerados, "Rangos", ("NUMVENTA", "Ventas Nro.", 85), ("CodigoBarra", "Cod. Producto", 90), ("CodProducto", "CodProducto", 0), ("Rango1", "Desde", 120), ("Rango2", "Hasta", 120), ("Cantidad", "Cantidad", Width - 725));
+    private void MakeDataStyle() => Estilo(dgDetalle, "detVentas", ("Lin", "", 30), ("CodigoBarra", "Codigo", 90), ("Descripcion", "Descripción", Width - 607), ("PorDesc", "% Desc.", 74), ("Cantidad", "Cantidad", 78),
+        ("Precioventabruto", "Precio", 78), ("Exenta", "Exenta", 78), ("Gravada", "Gravada", 78), ("NumPrioridad", "Lista Precio", 50), ("NumCelular", "Celular Nº", 80), ("DesSucursal", "Depósito", 60), ("Rangos", "Rangos", 500));
+
+    /// <summary>The sale's lines: the product, its price list, currency, quantity, prices, costs, rates, discount, amounts, warehouse, units' ranges and phone.</summary>
+    private void MakeTable()
+    {
+        detVentas = TablaLineas("detVentas", "CodProducto");
+        detVentas.Columns.Add("CodLinea", typeof(long));
+        detVentas.Columns.Add("CodPrioridad", typeof(long));
+        foreach (string columna in new[] { "CodigoBarra", "NumPrioridad", "Descripcion", "CodMonedaProducto", "Cantidad", "Precioventabruto", "Precioventaneto", "Precioventalista", "Costopromedio",
+            "UltimoCosto", "PorIva", "PorDesc", "Porcencomi", "Descuento", "Exenta", "Gravada", "Iva", "CodSucursal", "DesSucursal", "Rangos", "NumCelular" })
+            detVentas.Columns.Add(columna, typeof(string));
+    }
+
+    /// <summary>
+    /// The line in the boxes into detVentas (over the line being changed, or as a new one): its net
+    /// price without the discount (and without VAT where it is taxed), its VAT, its costs in the
+    /// sale's currency; then the totals.
+    /// </summary>
+    private void MakeDataSet()
+    {
+        decimal cantidad = Conversions.ToDecimal(TxtMoneda3.Text);
+        decimal precio = Conversions.ToDecimal(TxtMoneda4.Text);
+        decimal porcentajeVigente, porcentajeVigenteCompra;
+        if (ClienteExento == 1)
+            porcentajeVigente = porcentajeVigenteCompra = 0m;
+        else if (Conversions.ToDouble(Principal.CALCIVA) == 1.0 && Conversions.ToDecimal(TxtMoneda6.Text) != 0m)
+        {
+            porcentajeVigente = Conversions.ToDecimal(TxtMoneda23.Text);
+            porcentajeVigenteCompra = Conversions.ToDecimal(TxtMoneda22.Text);
+        }
+        else
+        {
+            porcentajeVigente = Conversions.ToDecimal(TxtMoneda20.Text);
+            porcentajeVigenteCompra = Conversions.ToDecimal(TxtMoneda19.Text);
+        }
+        decimal porDescuento = Conversions.ToDecimal(Conversions.ToDouble(Principal.CALCDESC) == 1.0 ? TxtMoneda17.Text : TxtMoneda33.Text);
+        decimal descuento = Math.Round(precio * porDescuento / 100m, canDecimales);
+        decimal descuentoSinTotal = Math.Round(cantidad * precio * porDescuento / 100m, canDecimales);
+        decimal monto = 0m, exenta = 0m, iva = 0m;
+        decimal precioventaneto = precio - descuento;
+        if (Conversions.ToDecimal(TxtMoneda6.Text) == 0m)
+            monto = cantidad * precio;
+        else
+        {
+            exenta = cantidad * precio;
+            if (ClienteExento != 1)
+                precioventaneto /= porcentajeVigente;
+            iva = cantidad * precioventaneto * porcentajeVigenteCompra / 100m;
+        }
+        if (TxtMoneda31.Text == "")
+            TxtMoneda31.Text = "0";
+        if (Operators.ConditionalCompareObjectNotEqual(TextBox10.Tag, TextBox6.Tag, false))
+        {
+            TxtMoneda18.Text = Conversions.ToString(Math.Round(Conversions.ToDecimal(TxtMoneda18.Text) * Conversions.ToDecimal(TxtMoneda15.Text) / Conversions.ToDecimal(TxtMoneda1.Text), 5));
+            TxtMoneda31.Text = Conversions.ToString(Math.Round(Conversions.ToDecimal(TxtMoneda31.Text) * Conversions.ToDecimal(TxtMoneda15.Text) / Conversions.ToDecimal(TxtMoneda1.Text), 5));
+        }
+        TxtMoneda18.TextoSQL(Conversions.ToString(Math.Round(Conversions.ToDouble(TxtMoneda18.Text), canDecimales)));
+        TxtMoneda31.TextoSQL(Conversions.ToString(Math.Round(Conversions.ToDouble(TxtMoneda31.Text), canDecimales)));
+        TxtMoneda5.TextoSQL(Conversions.ToString(Math.Round(monto, canDecimales)));
+        TxtMoneda6.TextoSQL(Conversions.ToString(Math.Round(exenta, canDecimales)));
+        DataRow fila;
+        if (EstadoDetalle == 2)
+        {
+            fila = detVentas.Rows[Linea - 1];
+            Linea = 0;
+            EstadoDetalle = 0;
+        }
+        else
+        {
+            fila = detVentas.NewRow();
+            fila["Lin"] = detVentas.Rows.Count + 1;
+            detVentas.Rows.Add(fila);
+        }
+        fila["CodProducto"] = TextBox9.Tag;
+        fila["CodigoBarra"] = TextBox9.Text;
+        fila["CodLinea"] = Conversions.ToLong(CodigoLinea.Text);
+        fila["CodPrioridad"] = TextBox36.Tag;
+        fila["NumPrioridad"] = TextBox36.Text;
+        fila["Descripcion"] = TextBox10.Text;
+        fila["CodMonedaProducto"] = TextBox10.Tag;
+        fila["Cantidad"] = TxtMoneda3.Text;
+        fila["precioventabruto"] = TxtMoneda4.Text;
+        fila["precioventaneto"] = precioventaneto;
+        fila["precioventalista"] = precioventalista;
+        fila["Costopromedio"] = TxtMoneda31.Text;
+        fila["UltimoCosto"] = TxtMoneda18.Text;
+        fila["PorIva"] = porcentajeVigenteCompra;
+        fila["PorDesc"] = porDescuento;
+        fila["Porcencomi"] = Principal.funcion.Validar_Tabla("PORCENCOMI", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Conversions.ToString(Principal.EmpCodigo));
+        fila["Descuento"] = descuentoSinTotal;
+        fila["Exenta"] = TxtMoneda5.Text;
+        fila["Gravada"] = TxtMoneda6.Text;
+        fila["Iva"] = iva;
+        fila["CodSucursal"] = TextBox35.Tag;
+        fila["DesSucursal"] = TextBox35.Text;
+        fila["Rangos"] = "";
+        fila["NumCelular"] = TextBox38.Text;
+        MakeTotales();
+    }
+
+    public void agregarNuevoDetalle()
+    {
+        limpiarDetalle();
+        TextBox9.Focus();
+    }
+
+    /// <summary>
+    /// The line entered added to the sale (product, warehouse and quantity required, a product once);
+    /// a line of cards, equipment (ESN) or SIM cards opens the panel where its units are entered.
+    /// </summary>
+    public void agregarDetalle()
+    {
+        if (TextBox9.Text == "")
+        {
+            Mensajes("El codigo ingresado no existe");
+            TextBox9.Focus();
+            return;
+        }
+        if (TextBox35.Text == "")
+        {
+            Mensajes("Ingrese un Codigo de Salida");
+            TextBox35.Focus();
+            return;
+        }
+        if (TxtMoneda3.Text == "")
+            TxtMoneda3.Text = "0";
+        if (TxtMoneda4.Text == "")
+            TxtMoneda4.Text = "0";
+        if (Conversions.ToDecimal(TxtMoneda3.Text) == 0m)
+        {
+            Mensajes("Ingrese la cantidad");
+            txtFocus.Text = "nolimpia";
+            TxtMoneda3.Focus();
+            return;
+        }
+        if (Conversions.ToDecimal(TxtMoneda4.Text) == 0m)
+            Mensajes("Atención...No ha ingresado el Precio de venta");
+        foreach (DataRow linea in detVentas.Rows)
+            if (Operators.ConditionalCompareObjectEqual(linea["CodigoBarra"], TextBox9.Text, false) && EstadoDetalle == 0)
+            {
+                Mensajes("Este producto ya fue ingresado...");
+                limpiarDetalle();
+                TextBox9.Focus();
+                return;
+            }
+        MakeDataSet();
+        MakeDataStyle();
+        dgDetalle.DataSource = detVentas;
+        bool conLineas = detVentas.Rows.Count > 0;
+        GroupBox2.Enabled = !conLineas;
+        GroupBox7.Enabled = !conLineas;
+        TextBox6.Enabled = !conLineas;
+        CantidadAux = Conversions.ToDecimal(TxtMoneda3.Text);
+        string lineaProducto = CodigoLinea.Text.Trim();
+        object producto = TextBox9.Tag;
+        limpiarDetalle();
+        MostrarLineas();
+        CalcularVuelto();
+        cmdAceptaFormaCobro.Enabled = true;
+        if (MostrarPaneles)
+        {
+            if (Conversion.Val(lineaProducto) == CodLineaTarjeta && Operators.ConditionalCompareObjectNotEqual(producto, Principal.CARGAEXPRES, false))
+            {
+                Mensajes("Estas Ingresando la Linea Tarjeta...");
+                AbrirUnidades(Panel4, TextBox5, TextBox20);
+            }
+            if (!YaMostroPrimerPanel && Conversion.Val(lineaProducto) == CodLineaDsn)
+            {
+                Mensajes("Estas Ingresando la Linea Aparatos");
+                AbrirUnidades(Panel8, TextBox21);
+            }
+            YaMostroPrimerPanel = false;
+            if (Conversion.Val(lineaProducto) == CodLineaSimCard)
+            {
+                Mensajes("Estas Ingresando la Linea SIMCARD");
+                AbrirUnidades(Panel9, TextBox19, TextBox37);
+            }
+        }
+        CantidadAux1 = 0m;
+        TextBox35.Enabled = true;
+    }
+
+    /// <summary>The panel where a line's units are entered shown, its boxes empty and enabled, the focus on the first.</summary>
+    private void AbrirUnidades(Panel panel, params TextBox[] cajas)
+    {
+        Panel2.Enabled = true;
+        panel.Visible = true;
+        foreach (TextBox caja in cajas)
+        {
+            caja.Text = "";
+            caja.Enabled = true;
+        }
+        cajas[0].Focus();
+    }
+
+    private void CargarRangoGenerados()
+    {
+        if (TextBox1.Text.Trim().Length == 0)
+            return;
+        detRango = sentVentas.CargarRangosGenerados(Conversions.ToLong(Conversion.Val(TextBox1.Text)));
+        if (detRango.Rows.Count > 0)
+        {
+            dgRangosGenerados.DataSource = detRango;
+            MakeStyleRangosGenerados();
+        }
+    }
+
+    /// <summary>The equipment (ESN) the sale sold, read back into detDsn.</summary>
+    private void CargarDsnBinds()
+    {
+        if (TextBox1.Text.Trim().Length == 0)
+            return;
+        dt = sentVentas.CargarDsn_MODIFICADO(TextBox1.Text);
+        if (dt.Rows.Count == 0)
+            return;
+        foreach (DataRow r in dt.Rows)
+        {
+            TextBox9.Text = Conversions.ToString(r["CODPRODUCTO"]);
+            TextBox21.Tag = r["CODEQUIPO"];
+            TextBox21.Text = Conversions.ToString(r["ESN"]);
+            TextBox35.Tag = r["CODSUCURSAL"];
+            MakeDataseDsn();
+        }
+        dgDsn.DataSource = detDsn;
+        MakeStyleDSN();
+    }
+
+    private void CargarSimCardBinds()
+    {
+        if (TextBox1.Text.Trim().Length == 0)
+            return;
+        detSimcard = sentVentas.CargarSimCard(TextBox1.Text);
+        if (detSimcard.Rows.Count > 0)
+        {
+            dgSimcard.DataSource = detSimcard;
+            MakeStyleSimcard();
+        }
+    }
+
+    /// <summary>A unit into its table: over the one being changed (estado 2, its line), or as a new line; its product the line's or the panel's.</summary>
+    private DataRow Unidad(DataTable tabla, ref int estado, ref int linea, Panel panel)
+    {
+        DataRow fila;
+        if (estado == 2)
+        {
+            fila = tabla.Rows[linea - 1];
+            fila["CodProducto"] = panel.Tag;
+            linea = 0;
+            estado = 0;
+        }
+        else
+        {
+            fila = tabla.NewRow();
+            fila["Lin"] = tabla.Rows.Count + 1;
+            tabla.Rows.Add(fila);
+            fila["CodProducto"] = TextBox9.Tag;
+        }
+        fila["Descripcion"] = TextBox10.Text;
+        fila["Cantidad"] = 1;
+        fila["CodSucursal"] = TextBox35.Tag;
+        return fila;
+    }
+
+    private void MakeDataseDsn()
+    {
+        if (detDsn.Rows.Count == 0)
+            MakeTableDsn();
+        DataRow fila = Unidad(detDsn, ref EstadoDetalle6, ref Linea_6, Panel8);
+        fila["CodDsn"] = TextBox21.Tag;
+        fila["ESN"] = TextBox21.Text;
+    }
+
+    private void MakeDataseSimCard()
+    {
+        if (detSimcard.Rows.Count == 0)
+            MakeTableSimcard();
+        DataRow fila = Unidad(detSimcard, ref EstadoDetalle7, ref Linea_7, Panel9);
+        fila["CodSimcard"] = TextBox19.Tag;
+        fila["NUMSIMCARD"] = TextBox19.Text;
+        fila["NumTelefono"] = TextBox37.Text;
+    }
+
+    /// <summary>Each line's card ranges (from / to) written into its Rangos column.</summary>
+    public string CapturarRangos()
+    {
+        string rangos = "";
+        foreach (DataRow linea in detVentas.Rows)
+        {
+            foreach (DataRow tarjeta in detTarjeta.Rows)
+                if (Operators.ConditionalCompareObjectEqual(linea["CodProducto"], tarjeta["CodProducto"], false))
+                    rangos += Conversions.ToString(tarjeta["DesdeCodigo"]) + " / " + Conversions.ToString(tarjeta["HastaCodigo"]) + "   --   ";
+            linea["Rangos"] = rangos;
+            rangos = "";
+        }
+        return rangos;
+    }
+
+    /// <summary>An equipment's ESN entered: not more than the line's quantity, each once; the grids on the last.</summary>
+    private void CargarDsn()
+    {
+        if (TextBox21.Text.Trim().Length == 0)
+        {
+            Panel8.Visible = false;
+            MostrarPanel = false;
+            HabilitarPaneles();
+            TextBox9.Focus();
+        }
+        detDsn.DefaultView.RowFilter = " CodProducto = " + Conversions.ToString(TextBox9.Tag);
+        bool lleno = detDsn.DefaultView.Count == CantidadAux && EstadoDetalle6 == 0;
+        detDsn.DefaultView.RowFilter = "";
+        if (lleno)
+        {
+            Mensajes("La cantidad de ESN cargada no puede superar a la Cantidad de la Venta...");
+            TextBox21.Text = "";
+            TextBox21.Focus();
+            return;
+        }
+        foreach (DataRow r in detDsn.Rows)
+            if (Operators.ConditionalCompareObjectEqual(TextBox21.Tag, r["CodDsn"], false))
+            {
+                Mensajes("ESN ya fue cargado en el detalle...");
+                TextBox21.Focus();
+                return;
+            }
+        MakeDataseDsn();
+        MakeStyleDSN();
+        MakeStyleESN();
+        dgDsn.DataSource = detDsn;
+        dgEsn.DataSource = detDsn;
+        dgDsn.CurrentCell = new DataGridCell(detDsn.Rows.Count - 1, 0);
+        TextBox21.Text = "";
+        TextBox21.Focus();
+    }
+
+    /// <summary>A SIM card entered: not more than the line's quantity, each once, a 10-digit phone where one is given.</summary>
+    private void CargarSimCard()
+    {
+        if (TextBox19.Text.Trim().Length == 0)
+        {
+            TextBox19.Focus();
+            return;
+        }
+        detSimcard.DefaultView.RowFilter = "CodProducto = " + Conversions.ToString(TextBox9.Tag);
+        if (detSimcard.DefaultView.Count == CantidadAux && EstadoDetalle7 == 0)
+        {
+            Mensajes("La cantidad de SimCard cargada no puede superar a la Cantidad de la Venta...");
+            TextBox19.Text = "";
+            TextBox37.Text = "";
+            TextBox19.Focus();
+            detSimcard.DefaultView.RowFilter = "";
+            dgSimcard.DataSource = detSimcard;
+            return;
+        }
+        foreach (DataRow r in detSimcard.Rows)
+            if (Operators.ConditionalCompareObjectEqual(TextBox19.Tag, r["CodSimcard"], false))
+            {
+                Mensajes("SIMCARD ya fue cargado en el detalle...");
+                TextBox19.Focus();
+                return;
+            }
+        if (TextBox37.Text.Trim().Length > 0 && TextBox37.Text.Trim().Length < 10)
+        {
+            Mensajes("El número de celular debe tener 10 digitos...");
+            TextBox37.Focus();
+            return;
+        }
+        detSimcard.DefaultView.RowFilter = "";
+        MakeDataseSimCard();
+        MakeStyleSimcard();
+        dgSimcard.DataSource = detSimcard;
+        dgSimcard.CurrentCell = new DataGridCell(detSimcard.Rows.Count - 1, 0);
+        TextBox19.Text = "";
+        TextBox37.Text = "";
+        TextBox19.Focus();
     }
 }
