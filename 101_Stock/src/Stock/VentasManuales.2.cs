@@ -226,7 +226,7 @@ namespace Stock
 				}
 				// MODIFICAR
 				if (Operators.CompareString(cmdGrabar.Text, "&GrabarMod.", false) == 0)
-					if (sentVentas.MODIFICAR(Conversions.ToLong(TextBox1.Text), Principal.UsuCodigo, Principal.EmpCodigo, Conversions.ToInteger(TextBox17.Tag), detCobranza, ref dtFormaCobro, ref dtCheque, dtTarjeta, dtNotaCredito, TextBox13.Text, Conversions.ToInteger(TextBox3.Tag), Label61.Text, Conversions.ToDate(Fecha1.FechaCadena), TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, Conversions.ToLong(TextBox6.Tag), Conversions.ToString(vuelto), Principal.NumCaja) == -1L)
+					if (sentVentas.Modificar(Conversions.ToLong(TextBox1.Text), Principal.UsuCodigo, Principal.EmpCodigo, Conversions.ToInteger(TextBox17.Tag), detCobranza, ref dtFormaCobro, ref dtCheque, dtTarjeta, dtNotaCredito, TextBox13.Text, Conversions.ToInteger(TextBox3.Tag), Label61.Text, Conversions.ToDate(Fecha1.FechaCadena), TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, Conversions.ToLong(TextBox6.Tag), Conversions.ToString(vuelto), Principal.NumCaja) == -1L)
 					{
 
 						WinPopup.WinPopup iu = null;
@@ -398,7 +398,7 @@ namespace Stock
 			else if (Interaction.MsgBox("¿Desea eliminar el Comprobante?", MsgBoxStyle.YesNo | MsgBoxStyle.Question, "Ventas") == MsgBoxResult.Yes)
 			{
 				if (Principal.funcion.Validar_Tabla("ESTADO", "VENTAS", "CODVENTA", Conversions.ToString(Conversion.Val(TextBox1.Text)), Conversions.ToString(Principal.EmpCodigo)) == 0L)
-					if (sentVentas.eliminar(checked((long)Math.Round(Conversion.Val(TextBox1.Text))), Conversions.ToLong(TextBox17.Tag), detVentas, detCobranza, Principal.EmpCodigo, Conversions.ToLong(TextBox6.Tag), TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TextBox4.Text, Conversions.ToLong(TextBox3.Tag), Principal.UsuCodigo, Fecha1.FechaCadena, TxtMoneda12.TxtMonedaBase, Conversions.ToLong(TextBox2.Tag)))
+					if (sentVentas.eliminar(checked((long)Math.Round(Conversion.Val(TextBox1.Text))), Conversions.ToLong(TextBox17.Tag), detVentas, detCobranza, Principal.EmpCodigo, Conversions.ToLong(TextBox6.Tag), TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TextBox4.Text, Conversions.ToLong(TextBox3.Tag), Principal.UsuCodigo, Fecha1.FechaCadena, TxtMoneda12.TxtMonedaBase, Conversions.ToLong(TextBox2.Tag), 0L, null))
 					{
 						Mensajes("Registro eliminado correctamente");
 						limpiar();
@@ -412,7 +412,7 @@ namespace Stock
 					}
 
 				if (Principal.funcion.Validar_Tabla("ESTADO", "VENTAS", "CODVENTA", Conversions.ToString(Conversion.Val(TextBox1.Text)), Conversions.ToString(Principal.EmpCodigo)) == 1L)
-					if (sentVentas.eliminarAnulado(checked((long)Math.Round(Conversion.Val(TextBox1.Text))), Conversions.ToLong(TextBox17.Tag), detVentas, detCobranza, Principal.EmpCodigo, Conversions.ToLong(TextBox6.Tag), TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TextBox4.Text, Conversions.ToLong(TextBox3.Tag), Principal.UsuCodigo, Fecha1.FechaCadena, TxtMoneda12.TxtMonedaBase, Conversions.ToLong(TextBox2.Tag)))
+					if (sentVentas.eliminar(checked((long)Math.Round(Conversion.Val(TextBox1.Text))), Conversions.ToLong(TextBox17.Tag), detVentas, detCobranza, Principal.EmpCodigo, Conversions.ToLong(TextBox6.Tag), TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TextBox4.Text, Conversions.ToLong(TextBox3.Tag), Principal.UsuCodigo, Fecha1.FechaCadena, TxtMoneda12.TxtMonedaBase, Conversions.ToLong(TextBox2.Tag), 1L, null))
 					{
 						Mensajes("Registro eliminado correctamente");
 						limpiar();
@@ -471,7 +471,7 @@ namespace Stock
 			if (CargarDatos)
 			{
 				dtCodigo.Rows.Clear();
-				dtCodigo = sentVentas.DsRecorrerCodigo(Principal.EmpCodigo, where);
+				dtCodigo = sentVentas.DsRecorrerCodigo(Principal.EmpCodigo, where).Tables[0];
 				AsignarDataBinds();
 				CargarDatos = false;
 			}

@@ -267,7 +267,7 @@ namespace Stock
                     if (String.Compare(TipoImpresion, "Ticket", false) == 0)
                     {
                         // Si es Boleta de Venta normal Imprime
-                        Principal.informe.ImprimirBoletaVenta(Principal.nomImpresora, Convert.ToInt64(Conversion.Val(TextBox1.Text)), Principal.SucCodigo, Principal.DesCobrador, canDecimales, Principal.EmpCodigo, "0", Principal.PuertoTicket ,Principal.NroTimbrado, Principal.FechaValidez," ","");
+                        Principal.informe.ImprimirBoletaVenta(Principal.nomImpresora, Convert.ToInt64(Conversion.Val(TextBox1.Text)), Principal.SucCodigo, Principal.DesCobrador, canDecimales, Principal.EmpCodigo, "0", Principal.puertoTicket ,Principal.NroTimbrado, Principal.FechaValidez," ","");
                         contImpresion += 1L;
                     }
                     else if (String.Compare(TipoImpresion, "Factura", false) == 0)
@@ -393,7 +393,7 @@ namespace Stock
 
                         // Decimals come from Principal.CANDECIMALESIMPORTE here, not from
                         // canDecimales as in the ticket print above.
-                        Principal.informe.ImprimirBoletaGiros(Principal.nomImpresora, Convert.ToInt64(Conversion.Val(TextBox1.Text)), Principal.SucCodigo, Principal.DesCobrador, Conversions.ToInteger(Principal.CANDECIMALESIMPORTE), Principal.EmpCodigo, "0", Principal.PuertoTicket, Principal.NroTimbrado, Principal.FechaValidez,"", remNroRemesa, remNroDocumento, remNombreRemitente, remDireccion, girNroReferencia, girNombreBeneficiario, girCedBeneficiario, girBancoCobro, TextBox18.Text, "");                                                    
+                        Principal.informe.ImprimirBoletaGiros(Principal.nomImpresora, Convert.ToInt64(Conversion.Val(TextBox1.Text)), Principal.SucCodigo, Principal.DesCobrador, Conversions.ToInteger(Principal.CANDECIMALESIMPORTE), Principal.EmpCodigo, "0", Principal.puertoTicket, Principal.NroTimbrado, Principal.FechaValidez,"", remNroRemesa, remNroDocumento, remNombreRemitente, remDireccion, girNroReferencia, girNombreBeneficiario, girCedBeneficiario, girBancoCobro, TextBox18.Text, "");                                                    
                     }
                     else if (String.Compare(TipoImpresion, "Factura", false) == 0)
                         // Si es Boleta de Venta normal Imprime
@@ -478,7 +478,7 @@ namespace Stock
                             return;
                         }
                         
-                        Principal.informe.ImprimirBoletaGirosRecibo(Principal.nomImpresora, Convert.ToInt64(Conversion.Val(TextBox1.Text)), Principal.SucCodigo, Principal.DesCobrador, Conversions.ToInteger(Principal.CANDECIMALESIMPORTE), Principal.EmpCodigo, "0", Principal.PuertoTicket, Principal.NroTimbrado, Principal.FechaValidez,"", girNroReferencia, girNombreBeneficiario, girCedBeneficiario, girBancoCobro, TextBox18.Text, "");                                                     
+                        Principal.informe.ImprimirBoletaGirosRecibo(Principal.nomImpresora, Convert.ToInt64(Conversion.Val(TextBox1.Text)), Principal.SucCodigo, Principal.DesCobrador, Conversions.ToInteger(Principal.CANDECIMALESIMPORTE), Principal.EmpCodigo, "0", Principal.puertoTicket, Principal.NroTimbrado, Principal.FechaValidez,"", girNroReferencia, girNombreBeneficiario, girCedBeneficiario, girBancoCobro, TextBox18.Text, "");                                                     
                     }
                     else if (String.Compare(TipoImpresion, "Factura", false) == 0)
                         // Si es Boleta de Venta normal Imprime

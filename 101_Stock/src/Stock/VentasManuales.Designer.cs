@@ -236,9 +236,9 @@ namespace Stock{
 					else {
 						
 						aux = Conversions.ToDecimal(cotizacion1.Text);
-						importeAuxiliar = importeCobro * aux;
+						importeAuxiliar = importeCobro * Conversions.ToDecimal(aux);
 						aux = Conversions.ToDecimal(TxtMoneda1.Text);
-						importeIngresado += Math.Round(importeAuxiliar / aux, this.canDecimalesRedondeo);
+						importeIngresado += Math.Round(importeAuxiliar / Conversions.ToDecimal(aux), this.canDecimalesRedondeo);
 
 					}
 					MakeDatasetFormaCobro();
@@ -426,9 +426,9 @@ namespace Stock{
 									}
 									else {
                                         aux = Conversions.ToDecimal(cotizacion1.Text);
-										importeAuxiliar = importeCobro * aux;
+										importeAuxiliar = importeCobro * Conversions.ToDecimal(aux);
 										aux = Conversions.ToDecimal(TxtMoneda1.Text);
-                                        importeIngresado += Math.Round(importeAuxiliar / aux, this.canDecimalesRedondeo);
+                                        importeIngresado += Math.Round(importeAuxiliar / Conversions.ToDecimal(aux), this.canDecimalesRedondeo);
 
                                     }
 

@@ -1334,4 +1334,434 @@ public partial class VentasManuales
         TextBox37.Text = "";
         TextBox19.Focus();
     }
+
+    /// <summary>The decimals of the line product's currency on its rate and cost boxes.</summary>
+    public void DecimalCotizacionProducto()
+    {
+        string decimalesProducto = Conversions.ToBoolean(Principal.funcion.Descripcion_Tabla("DECIMALES", "MONEDA", "CODMONEDA", Conversions.ToString(TextBox10.Tag), Conversions.ToString(Principal.EmpCodigo))) ? Principal.CANDECIMALESIMPORTE : "0";
+        foreach (TxtMoneda.TxtMoneda importe in new[] { TxtMoneda15, TxtMoneda18, TxtMoneda31 })
+            importe.TxtMonedaDecimales = decimalesProducto;
+    }
+
+    /// <summary>The sale rate of the line product's currency for the sale's date, in TxtMoneda15.</summary>
+    public void CotizacionMonedaProducto() => TxtMoneda15.TextoSQL(CotizacionVenta(Conversions.ToLong(TextBox10.Tag)));
+
+    /// <summary>A currency's first sale rate for the date in Fecha1 ("" where it has none).</summary>
+    private string CotizacionVenta(long moneda)
+    {
+        DataTable cotizaciones = Principal.funcion.Moneda_Cotizacion(Principal.EmpCodigo, moneda, Fecha1.FechaCadena).Tables["Table"];
+        return cotizaciones == null || cotizaciones.Rows.Count == 0 ? "" : Conversions.ToString(cotizaciones.Rows[0]["Cotizacion1Venta"]);
+    }
+
+    /// <summary>
+    /// A product's price: the first of its prices that fits, in this order: the line's warehouse and
+    /// the list, the branch and the list, the sale's currency and the list, the list (converted), the
+    /// sale's currency, the first or second rate's currency (converted), the customer's type
+    /// (converted), any (converted). RetornarPrioridad keeps the list the price came from.
+    /// </summary>
+    public decimal SugerirPrecio(long CodProducto, long CodSucursal, long CodPrioridad)
+    {
+        detPrecio = sentVentas.Producto_Precio(CodProducto, Principal.EmpCodigo, 0).Tables[0];
+        for (int paso = 1; paso <= 9; paso++)
+        {
+            RetornarPrioridad = 0;
+            foreach (DataRow precio in detPrecio.Rows)
+            {
+                long moneda = Conversions.ToLong(precio["CODMONEDA"]);
+                txtPrecio.TxtMonedaDecimales = TxtMoneda24.TxtMonedaDecimales = Conversions.ToBoolean(Principal.funcion.Descripcion_Tabla("DECIMALES", "MONEDA", "CODMONEDA", Conversions.ToString(moneda), Conversions.ToString(Principal.EmpCodigo))) ? Principal.CANDECIMALESIMPORTE : "0";
+                TxtMoneda24.TextoSQL(CotizacionVenta(moneda));
+                txtPrecio.TextoSQL(Conversions.ToString(precio["PRECIOVENTA"]));
+                decimal importe = Conversions.ToDecimal(txtPrecio.Text);
+                bool lista = Operators.ConditionalCompareObjectEqual(precio["CODPRIORIDAD"], CodPrioridad, false);
+                bool tal = paso switch
+                {
+                    1 => Operators.ConditionalCompareObjectEqual(precio["CODSUCURSAL"], TextBox35.Tag, false) && lista,
+                    2 => Operators.ConditionalCompareObjectEqual(precio["CODSUCURSAL"], TextBox17.Tag, false) && lista,
+                    3 => Operators.ConditionalCompareObjectEqual(precio["CODMONEDA"], TextBox6.Tag, false) && lista,
+                    4 => lista,
+                    5 => Operators.ConditionalCompareObjectEqual(precio["CODMONEDA"], TextBox6.Tag, false),
+                    6 => Operators.ConditionalCompareObjectEqual(precio["CODMONEDA"], TextBox15.Tag, false),
+                    7 => Operators.ConditionalCompareObjectEqual(precio["CODMONEDA"], TextBox16.Tag, false),
+                    8 => Operators.ConditionalCompareObjectEqual(precio["CODTIPOCLIENTE"], Conversion.Val(TextBox11.Text), false),
+                    _ => true
+                };
+                if (!tal)
+                    continue;
+                RetornarPrioridad = Conversions.ToLong(precio["CODPRIORIDAD"]);
+                // From the fourth step on, the price is converted from its currency to the sale's.
+                if (paso >= 4 && paso != 5)
+                    txtPrecio.Text = Conversions.ToString(Math.Round(importe * Conversions.ToDecimal(TxtMoneda24.Text) / Conversions.ToDecimal(TxtMoneda1.Text), canDecimales));
+                if (paso < 9)
+                    return Conversions.ToDecimal(txtPrecio.Text);
+            }
+            if (paso == 9 && detPrecio.Rows.Count > 0)
+                return Conversions.ToDecimal(txtPrecio.Text);
+        }
+        return 0m;
+    }
+
+    /// <summary>
+    /// The line's price suggested for the warehouse and list given (the branch's price where the
+    /// warehouse has none and prices may not be changed), shown without VAT for an exempt customer;
+    /// it is the list price that the line's price is checked against.
+    /// </summary>
+    private void PrecioLinea(object sucursal, object prioridad)
+    {
+        TxtMoneda4.Text = Conversions.ToString(SugerirPrecio(Conversions.ToLong(TextBox9.Tag), Conversions.ToLong(sucursal), Conversions.ToLong(prioridad)));
+        if (Principal.MODIFICAPRECIO == 0L && Conversions.ToDecimal(TxtMoneda4.Text) == 0m && RetornarPrioridad == 0L)
+        {
+            TxtMoneda4.Text = Conversions.ToString(SugerirPrecio(Conversions.ToLong(TextBox9.Tag), 0L, Conversions.ToLong(prioridad)));
+            if (Conversions.ToDecimal(TxtMoneda4.Text) == 0m)
+                Mensajes("Atención...El Producto no tiene un Precio Cargado...");
+        }
+        ListaLinea();
+    }
+
+    /// <summary>The line's price as the list price, without VAT for an exempt customer.</summary>
+    private void ListaLinea()
+    {
+        PrecioSinIva = Conversions.ToDecimal(TxtMoneda4.Text);
+        TxtMoneda4.TextoSQL(TxtMoneda4.Text);
+        precioventalista = Conversions.ToDecimal(TxtMoneda4.Text);
+        if (ClienteExento == 1)
+        {
+            if (Conversions.ToDecimal(TxtMoneda20.Text) == 0m)
+                TxtMoneda20.Text = "1";
+            TxtMoneda4.Text = Conversions.ToString(precioventalista / Conversions.ToDecimal(TxtMoneda20.Text));
+        }
+        TxtMoneda4.TextoSQL(TxtMoneda4.Text);
+        precioventalista = Conversions.ToDecimal(TxtMoneda4.Text);
+    }
+
+    /// <summary>
+    /// A product entered by its bar code: its data, currency and rate, costs, VAT and the customer's
+    /// discount, its price (the work order's labour at its amount), the line's amount; the express
+    /// top-up asks for the phone. An empty code ends the lines: on to the collection or the save.
+    /// </summary>
+    private void TextBox9_Validated(object sender, EventArgs e)
+    {
+        if (TextBox9.Text == "")
+        {
+            limpiarDetalle();
+            Control siguiente = MostrarPanel ? TextBox34 : cmdCobro.Enabled && Conversion.Val(TextBox13.Text) == 0.0 && dtFormaCobro.Rows.Count == 0 ? cmdCobro : cmdGrabar;
+            siguiente.Focus();
+            return;
+        }
+        long IdProducto = Principal.funcion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Conversions.ToString(Principal.EmpCodigo) + " AND PRODUCTOACTIVO = 1");
+        bool chequearidcircuito = !TextBox39.Text.Equals("");
+        if (IdProducto == 0L)
+        {
+            limpiarDetalle();
+            Mensajes("El codigo de producto no existe...");
+            TextBox9.Focus();
+            return;
+        }
+        if (EstadoDetalle == 0)
+            TxtMoneda3.TextoSQL(CantidadAux1 == 0m || CantidadAux1 == 1m ? "1" : Conversions.ToString(CantidadAux1));
+        TextBox9.Tag = IdProducto;
+        DataTable datos = sentVentas.Productos_Datos(Conversions.ToLong(TextBox9.Tag), Principal.EmpCodigo, Conversions.ToLong(TextBox17.Tag), Conversions.ToLong(Conversion.Val(TextBox11.Text)), Conversions.ToLong(TextBox6.Tag)).Tables[0].Copy();
+        LimpiarDatabindsMoneda();
+        LimpiarDatabinds();
+        TextBox10.DataBindings.Add("Text", datos, "DESPRODUCTO");
+        TextBox10.DataBindings.Add("Tag", datos, "CODMONEDA");
+        DecimalCotizacionProducto();
+        CotizacionMonedaProducto();
+        TxtMoneda18.DataBindings.Add("Text", datos, "ULTIMOCOSTO");
+        TxtMoneda19.DataBindings.Add("Text", datos, "PORCENTAJEIVA");
+        TxtMoneda20.DataBindings.Add("Text", datos, "COHEFICIENTEIVA");
+        TxtMoneda21.DataBindings.Add("Text", datos, "PORCENTAJEDESCUENTO");
+        CodigoLinea.DataBindings.Add("Text", datos, "CODLINEA");
+        TxtMoneda31.DataBindings.Add("Text", datos, "COSTOPP");
+        LimpiarDatabindsMoneda();
+        LimpiarDatabinds();
+        string descuento = Principal.funcion.Descripcion_Tabla("'') AS NADA,ISNULL(D.PORCENTAJEDESCUENTO,0",
+            "DESCUENTOPRODUCTO D, DESCUENTOCLIENTEPRODUCTO DC WHERE DC.CODDESCUENTO = D.CODDESCUENTO AND DC.CODCLIENTE = " + Conversions.ToString(TextBox2.Tag) +
+            " AND DC.CODPRODUCTO = " + Conversions.ToString(TextBox9.Tag) + " AND DC.CODEMPRESA = " + Conversions.ToString(Principal.EmpCodigo) + "--- ", "", "", Conversions.ToString(Principal.EmpCodigo));
+        TxtMoneda33.Text = Conversions.ToDouble(Principal.CALCDESC) == 1.0 ? TxtMoneda17.Text : descuento;
+        foreach (TxtMoneda.TxtMoneda importe in new[] { TxtMoneda19, TxtMoneda20, TxtMoneda21, TxtMoneda33 })
+            importe.TextoSQL(importe.Text);
+        TextBox7_Validated(null, null);
+        object circuito = TextBox35.Text.Trim().Length > 0 ? TextBox35.Tag : TextBox17.Tag;
+        if (chequearidcircuito && Operators.ConditionalCompareObjectEqual(Principal.MANOOBRA, TextBox9.Tag, false))
+        {
+            TxtMoneda4.Text = Conversions.ToString(ImporteManoOBra);
+            ListaLinea();
+        }
+        else
+            PrecioLinea(circuito, TextBox14.Tag);
+        if (!chequearidcircuito && cmdGrabar.Enabled && TxtMoneda3.Text != "")
+            ImporteLinea(false);
+        if (Operators.ConditionalCompareObjectEqual(TextBox9.Tag, Principal.CARGAEXPRES, false))
+        {
+            Panel2.Enabled = true;
+            Panel11.Visible = true;
+            if (TextBox38.Text.Trim().Length == 0)
+                TextBox38.Text = "098";
+            TextBox38.Focus();
+            TextBox38.SelectionStart = TextBox38.Text.Trim().Length;
+        }
+    }
+
+    /// <summary>
+    /// The line's warehouse: the branch where empty; another warehouse prices the line there and,
+    /// for a product whose stock is controlled, checks its stock there (unless negative stock is allowed).
+    /// </summary>
+    private void TextBox35_Validated(object sender, EventArgs e)
+    {
+        if (TextBox35.Text.Trim().Length == 0)
+        {
+            TextBox35.Tag = TextBox17.Tag;
+            TextBox35.Text = TextBox17.Text;
+            return;
+        }
+        TextBox35.Tag = Principal.funcion.Validar_Tabla("CODSUCURSAL", "SUCURSAL", "NUMSUCURSAL", TextBox35.Text, Conversions.ToString(Principal.EmpCodigo));
+        if (Operators.ConditionalCompareObjectEqual(TextBox35.Tag, 0, false))
+        {
+            Mensajes("Código no Existe..");
+            TextBox35.Text = "";
+            TextBox35.Focus();
+            return;
+        }
+        if (Operators.ConditionalCompareObjectEqual(TextBox35.Tag, TextBox17.Tag, false))
+            return;
+        PrecioLinea(TextBox35.Tag, TextBox36.Tag);
+        if (Principal.funcion.Validar_Tabla("CONTROLASTOCK", "PRODUCTOS", "CODPRODUCTO", Conversions.ToString(Conversion.Val(TextBox9.Tag)), Conversions.ToString(Principal.EmpCodigo)) != 0L)
+        {
+            System.Data.SqlClient.SqlDataReader dr = sentVentas.Producto_Sucursal(Conversions.ToLong(TextBox9.Tag), Conversions.ToLong(TextBox35.Tag));
+            if (!dr.HasRows && Principal.STOCKNEGATIVO == 0L)
+                SinExistencia("Este producto no tiene existencia en esta Sucursal...Verifique!!!");
+            else
+                while (dr.Read())
+                {
+                    decimal existencia = Conversions.ToDecimal(dr["CANTIDAD"]);
+                    if (TxtMoneda3.Text == "")
+                        TxtMoneda3.Text = "0";
+                    if (existencia == 0m && Principal.STOCKNEGATIVO == 0L)
+                        SinExistencia("Este producto no tiene existencia en esta Sucursal...Verifique!!!");
+                    else if (Conversions.ToDecimal(TxtMoneda3.Text) > existencia && Principal.STOCKNEGATIVO == 0L)
+                        SinExistencia("Este producto no tiene sufuciciente existencia en esta Sucursal...Verifique!!!");
+                }
+            dr.Close();
+        }
+        if (cmdGrabar.Enabled && TxtMoneda3.Text != "")
+            ImporteLinea(false);
+    }
+
+    private void SinExistencia(string mensaje)
+    {
+        Mensajes(mensaje);
+        limpiarDetalle();
+        TextBox9.Focus();
+    }
+
+    /// <summary>
+    /// The line's price list: the product's own where empty; another list (where the product has a
+    /// price in it) prices the line again.
+    /// </summary>
+    private void TextBox36_Validated(object sender, EventArgs e)
+    {
+        if (TextBox36.Text.Trim().Length == 0)
+        {
+            TextBox36.Tag = RetornarPrioridad;
+            TextBox36.Text = Principal.funcion.Descripcion_Tabla("NUMPRIORIDAD", "PRECIOPRIORIDAD", "CODPRIORIDAD", Conversions.ToString(TextBox36.Tag), Conversions.ToString(Principal.EmpCodigo));
+        }
+        else
+        {
+            TextBox36.Tag = Principal.funcion.Validar_Tabla("CODPRIORIDAD", "PRECIOPRIORIDAD", "NUMPRIORIDAD", TextBox36.Text, Conversions.ToString(Principal.EmpCodigo));
+            if (Operators.ConditionalCompareObjectEqual(TextBox36.Tag, 0, false))
+            {
+                Mensajes("Código no Existe..");
+                TextBox36.Text = "";
+                TextBox36.Focus();
+                return;
+            }
+        }
+        if (Operators.ConditionalCompareObjectEqual(TextBox36.Tag, RetornarPrioridad, false) || RetornarPrioridad == 0L)
+            return;
+        if (Principal.funcion.Validar_Tabla("CODPRIORIDAD", "PRECIO", "CODPRIORIDAD = " + Conversions.ToString(Conversions.ToLong(Conversion.Val(TextBox36.Tag))) + "  AND CODPRODUCTO = " +
+            Conversions.ToString(Conversions.ToLong(Conversion.Val(TextBox9.Tag))) + " AND CODEMPRESA = " + Conversions.ToString(Principal.EmpCodigo) + " ---", "", Conversions.ToString(Principal.EmpCodigo)) == 0L)
+        {
+            Mensajes("Este Producto no tiene cargado Precio para la Lista " + TextBox36.Text + " ");
+            TextBox36.Focus();
+            return;
+        }
+        TxtMoneda33.Text = "0";
+        PrecioLinea(TextBox17.Tag, TextBox36.Tag);
+        if (cmdGrabar.Enabled && TxtMoneda3.Text != "")
+            ImporteLinea(false);
+    }
+
+    /// <summary>
+    /// A range of TPY cards for the card line: both numbers, at least 11 digits, the same length, the
+    /// last four digits numeric, the first not above the last, not overlapping the line's ranges, not
+    /// more than the line's quantity, all in stock in the warehouse; then the range is added. Both
+    /// empty close the panel and write the ranges into the lines.
+    /// </summary>
+    private void cmdAceptarTarjeta_Click(object sender, EventArgs e)
+    {
+        if (TxtMoneda3.Text == "")
+            TxtMoneda3.Text = "0";
+        string desde = TextBox5.Text.Trim(), hasta = TextBox20.Text.Trim();
+        if (desde.Length == 0 && hasta.Length == 0)
+        {
+            HabilitarPaneles();
+            Panel4.Visible = false;
+            TextBox9.Focus();
+            CapturarRangos();
+            return;
+        }
+        TextBox caja = TextBox5;
+        string falta = desde.Length == 0 ? "Ingrese el Primer Número"
+            : hasta.Length == 0 ? "Ingrese el Último Número"
+            : desde.Length < 11 ? "El Primer Número debe tener al menos 11 Digitos"
+            : hasta.Length < 11 ? "El Último Número debe tener al menos 11 Digitos"
+            : desde.Length != hasta.Length ? "Los Numeros deben tener la misma Longitud"
+            : !Information.IsNumeric(desde.Substring(desde.Length - 4)) ? "Los Cuatro Últimos digitos del Primer Número no es válido"
+            : !Information.IsNumeric(hasta.Substring(hasta.Length - 4)) ? "Los Cuatro Últimos digitos del Último Número no es válido"
+            : Conversion.Val(desde) > Conversion.Val(hasta) ? "El Primer Número debe ser menor al Último Número" : null;
+        if (falta == "Ingrese el Último Número" || falta == "El Último Número debe tener al menos 11 Digitos" || falta == "Los Cuatro Últimos digitos del Último Número no es válido")
+            caja = TextBox20;
+        if (falta != null)
+        {
+            Mensajes(falta);
+            caja.Focus();
+            return;
+        }
+        decimal suma = 0m;
+        foreach (DataRow r in detTarjeta.Rows)
+        {
+            if (!Operators.ConditionalCompareObjectEqual(r["CodProducto"], TextBox9.Tag, false))
+                continue;
+            string rangoDesde = Conversions.ToString(r["DesdeCodigo"]), rangoHasta = Conversions.ToString(r["HastaCodigo"]);
+            if (EstadoDetalle3 == 0 && (string.CompareOrdinal(desde, rangoDesde) >= 0 && string.CompareOrdinal(desde, rangoHasta) <= 0 || string.CompareOrdinal(hasta, rangoDesde) >= 0 && string.CompareOrdinal(hasta, rangoHasta) <= 0))
+            {
+                Mensajes("El Rango ingresado no es válido...");
+                TextBox5.Focus();
+                return;
+            }
+            suma += Conversions.ToDecimal(r["Cantidad"]);
+        }
+        decimal cantidadRango = Conversions.ToDecimal(Conversion.Val(hasta) - Conversion.Val(desde) + 1.0);
+        if (suma + cantidadRango > CantidadAux)
+        {
+            Mensajes("El rango no corresponde a la cantidad ingresada...Verifique!!!");
+            TextBox5.Text = "";
+            TextBox20.Text = "";
+            TextBox5.Focus();
+            EstadoDetalle3 = 0;
+            return;
+        }
+        string resultado = CargarTarjetas(Conversions.ToLong(TextBox9.Tag), desde, hasta, Conversions.ToLong(cantidadRango), Conversions.ToLong(TextBox35.Tag));
+        if (resultado != "0")
+        {
+            Interaction.MsgBox(resultado, MsgBoxStyle.Critical, "Tarjetas");
+            return;
+        }
+        if (!GenerarTarjetas())
+            Interaction.MsgBox("Ha ocurrido un error durante la generación...", MsgBoxStyle.Exclamation, "Tarjetas");
+        else if (MostrarPaneles)
+        {
+            TextBox5.Text = "";
+            TextBox20.Text = "";
+            TextBox5.Focus();
+        }
+    }
+
+    /// <summary>The TPY cards of a range in stock in the warehouse counted into contador: "0", or why there are none.</summary>
+    private string CargarTarjetas(long codigo, string desde, string hasta, long cantotal, long sucursal) =>
+        ContarTarjetas(() => sentVentas.CargarTarjetas(codigo, desde.Trim(), hasta.Trim(), sucursal));
+
+    private string CargarTarjetasValidadas(long codigo, string desde, string hasta, long cantotal, long sucursal) =>
+        ContarTarjetas(() => sentVentas.CargarTarjetasValidadas(codigo, desde.Trim(), hasta.Trim(), sucursal));
+
+    private string ContarTarjetas(Func<System.Data.SqlClient.SqlDataReader> leer)
+    {
+        if (Operators.ConditionalCompareObjectEqual(TextBox9.Tag, 0, false))
+            return null;
+        if (detTpy.Rows.Count == 0)
+            MakeTableTpy();
+        System.Data.SqlClient.SqlDataReader dr = leer();
+        const string ninguna = "No existen Números de TPY´S en el rango ingresado....Verifique!!!";
+        try
+        {
+            if (!dr.HasRows)
+                return ninguna;
+            while (dr.Read())
+                contador = Conversions.ToDecimal(dr["CANTIDAD"]);
+            if (contador == 0m)
+                return ninguna;
+        }
+        catch (Exception)
+        {
+            return "Ha ocurrido un error durante la Venta de Tpy´s";
+        }
+        finally
+        {
+            dr.Close();
+        }
+        MakeStyleTpy();
+        if (detTpy.Rows.Count > 0)
+            dgTpy.DataSource = detTpy;
+        return "0";
+    }
+
+    /// <summary>
+    /// The card range (contador cards from the first number) validated in stock and added to the
+    /// line's ranges (or over the one being changed), its numbers zero-padded to the typed length;
+    /// a warning where some of them were already invoiced.
+    /// </summary>
+    private bool GenerarTarjetas()
+    {
+        try
+        {
+            if (detTarjeta.Rows.Count == 0)
+                MakeTableTarjetas();
+            long desde = Conversions.ToLong(Conversion.Val(TextBox5.Text.Trim()));
+            TextBox20.Text = Conversions.ToString(Conversion.Val(TextBox5.Text) + Conversions.ToDouble(contador) - 1.0);
+            long hasta = Conversions.ToLong(Conversion.Val(TextBox20.Text.Trim()));
+            string validadas = CargarTarjetasValidadas(Conversions.ToLong(TextBox9.Tag), TextBox5.Text.Trim(), TextBox20.Text.Trim(), hasta - desde + 1, Conversions.ToLong(TextBox35.Tag));
+            if (validadas != "0")
+            {
+                Interaction.MsgBox(validadas, MsgBoxStyle.Critical, "Tarjetas");
+                return false;
+            }
+            if (new SentTransferencias.Transferencias().CargarTpyFacturadosVentasModifica(Conversions.ToLong(TextBox9.Tag), TextBox5.Text.Trim(), TextBox20.Text.Trim(), Conversions.ToLong(TextBox35.Tag)).Rows.Count > 0)
+                Interaction.MsgBox("Existen TPY Facturados en el rango Ingresado...", MsgBoxStyle.Information, "Atención");
+            int largo = TextBox5.Text.Trim().Length;
+            DataRow fila;
+            if (EstadoDetalle3 == 2)
+            {
+                fila = detTarjeta.Rows[Linea_3 - 1];
+                fila["CodProducto"] = TextBox5.Tag;
+                Linea_3 = 0;
+                EstadoDetalle3 = 0;
+            }
+            else
+            {
+                fila = detTarjeta.NewRow();
+                fila["Lin"] = detTarjeta.Rows.Count + 1;
+                detTarjeta.Rows.Add(fila);
+                fila["CodProducto"] = TextBox9.Tag;
+            }
+            fila["CodSucursal"] = TextBox35.Tag;
+            fila["NumTpy"] = TextBox5.Text.Trim();
+            fila["Cantidad"] = contador;
+            fila["CantidadTotal"] = CantidadAux;
+            fila["DesdeCodigo"] = Conversions.ToString(desde).PadLeft(largo, '0');
+            fila["HastaCodigo"] = Conversions.ToString(hasta).PadLeft(largo, '0');
+            fila["CuatroPrimero"] = TextBox5.Text.Trim();
+            fila["CuatroUltimo"] = TextBox20.Text.Trim();
+            fila["Anteriores"] = 1;
+            fila["Despues"] = 1;
+            dgtarjetas.DataSource = detTarjeta;
+            MakeStyleTarjetas();
+            dgtarjetas.CurrentCell = new DataGridCell(detTarjeta.Rows.Count - 1, 0);
+            return true;
+        }
+        catch (Exception ex)
+        {
+            Interaction.MsgBox(ex.ToString());
+            return false;
+        }
+    }
 }

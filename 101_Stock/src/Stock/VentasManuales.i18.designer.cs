@@ -43,6 +43,7 @@ public partial class VentasManuales
     internal TxtMoneda.TxtMoneda TxtMoneda23;
     internal System.Windows.Forms.TextBox TextBox11;
     internal System.Windows.Forms.TextBox TextBox12;
+    internal TxtMoneda.TxtMoneda TxtMoneda24;
     internal TxtMoneda.TxtMoneda TxtMoneda22;
     internal System.Windows.Forms.RadioButton RadioButton2;
     internal System.Windows.Forms.RadioButton RadioButton1;
@@ -109,6 +110,7 @@ public partial class VentasManuales
     internal System.Windows.Forms.TextBox TextBox15;
     internal System.Windows.Forms.TextBox TextBox16;
     internal System.Windows.Forms.Panel Panel4;
+    internal System.Windows.Forms.Button cmdAceptarTarjeta;
     internal System.Windows.Forms.TextBox TextBox20;
     internal System.Windows.Forms.TextBox TextBox5;
     internal System.Windows.Forms.DataGrid dgtarjetas;
@@ -278,6 +280,10 @@ public partial class VentasManuales
         TextBox49.Validated += TextBox49_Validated;
         txtFocus.GotFocus += txtFocus_GotFocus;
         TxtMoneda4.Validated += txtmoneda4_Validated;
+        TextBox9.Validated += TextBox9_Validated;
+        TextBox35.Validated += TextBox35_Validated;
+        TextBox36.Validated += TextBox36_Validated;
+        cmdAceptarTarjeta.Click += cmdAceptarTarjeta_Click;
         dgCheque.MouseUp += dgCheque_MouseUp;
         dgTarjeta.MouseUp += dgTarjeta_MouseUp;
         dgNotaCredito.MouseUp += dgNotaCredito_MouseUp;
@@ -346,6 +352,7 @@ public partial class VentasManuales
         TxtMoneda23 = new TxtMoneda.TxtMoneda(components);
         TextBox11 = new System.Windows.Forms.TextBox();
         TextBox12 = new System.Windows.Forms.TextBox();
+        TxtMoneda24 = new TxtMoneda.TxtMoneda(components);
         TxtMoneda22 = new TxtMoneda.TxtMoneda(components);
         TextBox13 = new System.Windows.Forms.TextBox();
         RadioButton2 = new System.Windows.Forms.RadioButton();
@@ -424,6 +431,7 @@ public partial class VentasManuales
         TextBox15 = new System.Windows.Forms.TextBox();
         TextBox16 = new System.Windows.Forms.TextBox();
         Panel4 = new System.Windows.Forms.Panel();
+        cmdAceptarTarjeta = new System.Windows.Forms.Button();
         TextBox20 = new System.Windows.Forms.TextBox();
         TextBox5 = new System.Windows.Forms.TextBox();
         dgtarjetas = new System.Windows.Forms.DataGrid();
@@ -827,6 +835,12 @@ public partial class VentasManuales
         TextBox12.TabStop = false;
         TextBox12.Text = "TEXTBOX12 - CODIVA";
         TextBox12.Name = "TextBox12";
+        TxtMoneda24.Location = new System.Drawing.Point(16, 376);
+        TxtMoneda24.Size = new System.Drawing.Size(176, 20);
+        TxtMoneda24.TabIndex = 477;
+        TxtMoneda24.TabStop = false;
+        TxtMoneda24.Text = "TxtMoneda24 - COTIZACION MONEDA SUGERIDO";
+        TxtMoneda24.Name = "TxtMoneda24";
         TxtMoneda22.Location = new System.Drawing.Point(487, 283);
         TxtMoneda22.Size = new System.Drawing.Size(224, 20);
         TxtMoneda22.TabIndex = 22;
@@ -1293,6 +1307,12 @@ public partial class VentasManuales
         Panel4.TabIndex = 542;
         Panel4.Visible = false;
         Panel4.Name = "Panel4";
+        cmdAceptarTarjeta.BackColor = System.Drawing.Color.Transparent;
+        cmdAceptarTarjeta.Location = new System.Drawing.Point(160, 88);
+        cmdAceptarTarjeta.Size = new System.Drawing.Size(81, 23);
+        cmdAceptarTarjeta.TabIndex = 423;
+        cmdAceptarTarjeta.Text = "Aceptar";
+        cmdAceptarTarjeta.Name = "cmdAceptarTarjeta";
         TextBox20.Location = new System.Drawing.Point(112, 56);
         TextBox20.MaxLength = 11;
         TextBox20.Size = new System.Drawing.Size(272, 20);
@@ -1580,6 +1600,7 @@ public partial class VentasManuales
         TabPage4.Controls.Add(TextBox32);
         TabPage5.Controls.Add(dgNotaCredito);
         TabPage5.Controls.Add(TextBox33);
+        Panel4.Controls.Add(cmdAceptarTarjeta);
         Panel4.Controls.Add(TextBox20);
         Panel4.Controls.Add(TextBox5);
         Panel4.Controls.Add(dgtarjetas);
@@ -1623,6 +1644,7 @@ public partial class VentasManuales
         Controls.Add(TxtMoneda27);
         Controls.Add(TxtMoneda23);
         Controls.Add(TextBox11);
+        Controls.Add(TxtMoneda24);
         Controls.Add(TxtMoneda22);
         Controls.Add(TextBox17);
         Controls.Add(TxtMoneda21);
