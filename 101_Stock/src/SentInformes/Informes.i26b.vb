@@ -4,7 +4,7 @@ Namespace SentInformes
 ''' <summary>
 ''' The reprints of the Reimpresión de Comprobantes screen (the sale's ticket that is not booked,
 ''' NO_CONTABLE and the same after a stay, and the self-printed invoice's data) and the ranking of
-''' the Ranking de Compras por Cantidad screen, and the printed replenishment.
+''' the Ranking de Compras por Cantidad screen, the printed replenishment, and the list of the delivery runs.
 ''' </summary>
 Partial Public Class Informes
 
@@ -300,6 +300,17 @@ Partial Public Class Informes
                "ROUND(ISNULL(D.TOTALPUNTO, 0), @DECIMALES) AS Numero3 FROM CANJEPUNTOSDET D INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
                "WHERE D.CODCANJEPUNTOS = @CODIGO ORDER BY D.LINEANUMERO"
         Return Comprobante("", cabecera, detalle, empCodigo, Empresa(empCodigo), "", codCanje, canDecimales)
+    End Function
+
+    ''' <summary>
+    ''' The company's delivery runs (REPARTO) for the list report of the Reparto screen: the run's number,
+    ''' and its date, vehicle, driver and route as its description.
+    ''' </summary>
+    Public Function infReparto(ByVal titulo As String) As DataSet
+        Return Lista("SELECT RTRIM(R.NUMREPARTO) AS NUMERO, CONVERT(VARCHAR(10), R.FECHAREPARTO, 103) + ' ' + RTRIM(ISNULL(V.DESVEHICULO, '')) + ' - ' + " &
+                     "RTRIM(ISNULL(C.DESCHOFER, '')) + ' - ' + RTRIM(ISNULL(RU.DESRUTA, '')) AS DESCRIPCION, @EMPRESADES AS EMPRESA, @TITULO AS TITULO FROM REPARTO R " &
+                     "LEFT JOIN VEHICULOS V ON V.CODVEHICULO = R.CODVEHICULO LEFT JOIN CHOFERES C ON C.CODCHOFER = R.CODCHOFER LEFT JOIN RUTAS RU ON RU.CODRUTA = R.CODRUTA " &
+                     "WHERE R.CODEMPRESA = @EMPRESA ORDER BY CAST(R.NUMREPARTO AS NUMERIC(10))", "Linea", "@TITULO", titulo)
     End Function
 
 End Class

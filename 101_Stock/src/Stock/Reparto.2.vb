@@ -536,6 +536,7 @@ Partial Public Class Reparto
                     CODIGOBARRA = dr2.Item("CODBARRA")
                     DESPRODUCTO = dr2.Item("DESPRODUCTO")
                     TxtMoneda1.Text = dr2.Item("CANTIDAD")
+                    TxtMoneda1.TextoSQL(TxtMoneda1.Text)
                     CANTIDAD = TxtMoneda1.Text
                     TxtMoneda7.Text = dr2.Item("FALTANTE")
                     TxtMoneda7.TextoSQL(TxtMoneda7.Text)

@@ -21,7 +21,7 @@ Partial Public Class Reparto
     Friend WithEvents Label22 As System.Windows.Forms.Label
     Friend WithEvents Label23 As System.Windows.Forms.Label
 
-    Dim sentReparto As SentReparto.Reparto
+    Dim sentReparto As New SentReparto.Reparto
 
     Dim CargarDatos As Boolean
 

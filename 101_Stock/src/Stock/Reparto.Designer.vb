@@ -44,6 +44,12 @@ Partial Class Reparto
     Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents TxtMoneda2 As TxtMoneda.TxtMoneda
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
 
     Private components As System.ComponentModel.IContainer
 
@@ -111,6 +117,13 @@ Partial Class Reparto
         Me.TextBox3 = New System.Windows.Forms.TextBox()
         Me.TextBox5 = New System.Windows.Forms.TextBox()
         Me.TextBox6 = New System.Windows.Forms.TextBox()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.Label48 = New System.Windows.Forms.Label()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.TxtMoneda2 = New TxtMoneda.TxtMoneda(Me.components)
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox()
+        Me.GroupBox5 = New System.Windows.Forms.GroupBox()
         Me.SuspendLayout()
         '
         'TextBox4
@@ -184,7 +197,7 @@ Partial Class Reparto
         '
         'TextBox13
         '
-        Me.TextBox13.Location = New System.Drawing.Point(402, 40)
+        Me.TextBox13.Location = New System.Drawing.Point(530, 20)
         Me.TextBox13.Name = "TextBox13"
         Me.TextBox13.Size = New System.Drawing.Size(120, 22)
         Me.TextBox13.TabIndex = 9
@@ -309,14 +322,14 @@ Partial Class Reparto
         '
         'TextBox16
         '
-        Me.TextBox16.Location = New System.Drawing.Point(142, 124)
+        Me.TextBox16.Location = New System.Drawing.Point(270, 20)
         Me.TextBox16.Name = "TextBox16"
         Me.TextBox16.Size = New System.Drawing.Size(120, 22)
         Me.TextBox16.TabIndex = 25
         '
         'TxtMoneda5
         '
-        Me.TxtMoneda5.Location = New System.Drawing.Point(272, 124)
+        Me.TxtMoneda5.Location = New System.Drawing.Point(400, 20)
         Me.TxtMoneda5.Name = "TxtMoneda5"
         Me.TxtMoneda5.Size = New System.Drawing.Size(120, 22)
         Me.TxtMoneda5.TabIndex = 26
@@ -508,7 +521,7 @@ Partial Class Reparto
         '
         'Button2
         '
-        Me.Button2.Location = New System.Drawing.Point(402, 236)
+        Me.Button2.Location = New System.Drawing.Point(400, 48)
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(120, 22)
         Me.Button2.TabIndex = 51
@@ -516,7 +529,7 @@ Partial Class Reparto
         '
         'Button3
         '
-        Me.Button3.Location = New System.Drawing.Point(532, 236)
+        Me.Button3.Location = New System.Drawing.Point(530, 48)
         Me.Button3.Name = "Button3"
         Me.Button3.Size = New System.Drawing.Size(120, 22)
         Me.Button3.TabIndex = 52
@@ -532,14 +545,14 @@ Partial Class Reparto
         '
         'TextBox12
         '
-        Me.TextBox12.Location = New System.Drawing.Point(12, 264)
+        Me.TextBox12.Location = New System.Drawing.Point(10, 20)
         Me.TextBox12.Name = "TextBox12"
         Me.TextBox12.Size = New System.Drawing.Size(120, 22)
         Me.TextBox12.TabIndex = 54
         '
         'TextBox15
         '
-        Me.TextBox15.Location = New System.Drawing.Point(142, 264)
+        Me.TextBox15.Location = New System.Drawing.Point(140, 20)
         Me.TextBox15.Name = "TextBox15"
         Me.TextBox15.Size = New System.Drawing.Size(120, 22)
         Me.TextBox15.TabIndex = 55
@@ -581,14 +594,75 @@ Partial Class Reparto
         '
         'DgVentas
         '
-        Me.DgVentas.Location = New System.Drawing.Point(12, 464)
+        Me.DgVentas.Location = New System.Drawing.Point(6, 18)
         Me.DgVentas.Name = "DgVentas"
         Me.DgVentas.Size = New System.Drawing.Size(770, 160)
         Me.DgVentas.TabIndex = 61
         '
+        'Label4
+        '
+        Me.Label4.Location = New System.Drawing.Point(12, 718)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(190, 22)
+        Me.Label4.TabIndex = 62
+        '
+        'Label6
+        '
+        Me.Label6.Location = New System.Drawing.Point(207, 718)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(190, 22)
+        Me.Label6.TabIndex = 63
+        '
+        'Label8
+        '
+        Me.Label8.Location = New System.Drawing.Point(402, 718)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(190, 22)
+        Me.Label8.TabIndex = 64
+        '
+        'Label48
+        '
+        Me.Label48.Location = New System.Drawing.Point(597, 718)
+        Me.Label48.Name = "Label48"
+        Me.Label48.Size = New System.Drawing.Size(185, 22)
+        Me.Label48.TabIndex = 68
+        '
+        'TxtMoneda2
+        '
+        Me.TxtMoneda2.Location = New System.Drawing.Point(402, 124)
+        Me.TxtMoneda2.Name = "TxtMoneda2"
+        Me.TxtMoneda2.Size = New System.Drawing.Size(120, 22)
+        Me.TxtMoneda2.TabIndex = 65
+        Me.TxtMoneda2.Visible = False
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Controls.Add(Me.DgVentas)
+        Me.GroupBox2.Location = New System.Drawing.Point(6, 458)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(782, 182)
+        Me.GroupBox2.TabIndex = 66
+        Me.GroupBox2.Text = "VENTAS"
+        '
+        'GroupBox5
+        '
+        Me.GroupBox5.Controls.Add(Me.TextBox12)
+        Me.GroupBox5.Controls.Add(Me.TextBox15)
+        Me.GroupBox5.Controls.Add(Me.TextBox16)
+        Me.GroupBox5.Controls.Add(Me.TxtMoneda5)
+        Me.GroupBox5.Controls.Add(Me.TextBox13)
+        Me.GroupBox5.Controls.Add(Me.Button2)
+        Me.GroupBox5.Controls.Add(Me.Button3)
+        Me.GroupBox5.Location = New System.Drawing.Point(6, 640)
+        Me.GroupBox5.Name = "GroupBox5"
+        Me.GroupBox5.Size = New System.Drawing.Size(782, 76)
+        Me.GroupBox5.TabIndex = 67
+        Me.GroupBox5.Text = "Detalle Reparto Incompleto"
+        Me.GroupBox5.Visible = False
+        '
         'reparto
         '
-        Me.ClientSize = New System.Drawing.Size(792, 636)
+        Me.ClientSize = New System.Drawing.Size(792, 746)
         Me.Controls.Add(Me.TextBox4)
         Me.Controls.Add(Me.TextBox1)
         Me.Controls.Add(Me.TextBox7)
@@ -598,7 +672,6 @@ Partial Class Reparto
         Me.Controls.Add(Me.Label11)
         Me.Controls.Add(Me.Label13)
         Me.Controls.Add(Me.Label14)
-        Me.Controls.Add(Me.TextBox13)
         Me.Controls.Add(Me.TxtMoneda1)
         Me.Controls.Add(Me.Label22)
         Me.Controls.Add(Me.Label23)
@@ -614,8 +687,6 @@ Partial Class Reparto
         Me.Controls.Add(Me.Label36)
         Me.Controls.Add(Me.TextBox8)
         Me.Controls.Add(Me.Label15)
-        Me.Controls.Add(Me.TextBox16)
-        Me.Controls.Add(Me.TxtMoneda5)
         Me.Controls.Add(Me.TxtMoneda6)
         Me.Controls.Add(Me.TxtMoneda7)
         Me.Controls.Add(Me.TxtMoneda8)
@@ -640,17 +711,19 @@ Partial Class Reparto
         Me.Controls.Add(Me.Label45)
         Me.Controls.Add(Me.Label41)
         Me.Controls.Add(Me.Nuevo2)
-        Me.Controls.Add(Me.Button2)
-        Me.Controls.Add(Me.Button3)
         Me.Controls.Add(Me.cmdReporte)
-        Me.Controls.Add(Me.TextBox12)
-        Me.Controls.Add(Me.TextBox15)
         Me.Controls.Add(Me.TextBox2)
         Me.Controls.Add(Me.TextBox3)
         Me.Controls.Add(Me.TextBox5)
         Me.Controls.Add(Me.TextBox6)
         Me.Controls.Add(Me.DgDetalle)
-        Me.Controls.Add(Me.DgVentas)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.Label48)
+        Me.Controls.Add(Me.TxtMoneda2)
+        Me.Controls.Add(Me.GroupBox2)
+        Me.Controls.Add(Me.GroupBox5)
         Me.Name = "Reparto"
         Me.Text = "Reparto"
         Me.ResumeLayout(False)

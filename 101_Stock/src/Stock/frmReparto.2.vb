@@ -375,6 +375,7 @@ Partial Public Class frmReparto
                     ' The quantities pass through the text boxes so TextoSQL can reshape them;
                     ' afterwards the boxes show the last row's values.
                     TxtMoneda1.Text = dr2("CANTIDAD")
+                    TxtMoneda1.TextoSQL(TxtMoneda1.Text)
                     CANTIDAD = TxtMoneda1.Text
                     TxtMoneda7.Text = dr2("FALTANTE")
                     TxtMoneda7.TextoSQL(TxtMoneda7.Text)

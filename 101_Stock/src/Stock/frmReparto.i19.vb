@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+﻿Imports System.Data.SqlClient
 Imports System.Globalization
 
 Namespace stock
@@ -33,7 +33,7 @@ Partial Public Class frmReparto
 
     ''' <summary>The moves and the change and delete are offered only while the company has runs.</summary>
     Private Sub VerificarDatos()
-        If CargarDatos Then
+        If CargarDatos OrElse dsRecorrer Is Nothing Then
             dsRecorrer = sentReparto.DsRecorrerCodigo(EmpCodigo)
             CargarDatos = False
         End If
@@ -79,32 +79,9 @@ Partial Public Class frmReparto
         If Pantallas.Falta(Not IsDate(TextBox2.Text), "Debes ingresar una fecha valida. Ej 16/11/1980", TextBox2, Val(TextBox6.Tag) = 0, "Ingrese un Vehículo", TextBox6,
                            Val(TextBox3.Tag) = 0, "Ingrese un Chofer", TextBox3, Val(TextBox5.Tag) = 0, "Ingrese una Ruta", TextBox5,
                            dtDetalle.Rows.Count = 0, "El reparto no contiene ventas", TextBox8) Then Exit Sub
-        Dim codigo As Long
-        If cmdGrabar.Text = "&Grabar Mod." Then
-            codigo = CLng(TextBox4.Text)
-            If Not sentReparto.ModificarReparto(codigo, TextBox1.Text.Trim, CLng(TextBox3.Tag), CLng(TextBox5.Tag), CLng(TextBox6.Tag), TextBox2.Text, UsuCodigo, EmpCodigo) Then
-                Mensaje("El registro no se ha modificado, vuelva a intentarlo")
-                Exit Sub
-            End If
-        Else
-            codigo = sentReparto.Insertar(TextBox1.Text.Trim, CLng(TextBox3.Tag), CLng(TextBox5.Tag), CLng(TextBox6.Tag), TextBox2.Text, UsuCodigo, EmpCodigo)
-            If codigo = 0 Then
-                Mensaje("El registro no se ha grabado, vuelva a intentarlo")
-                Exit Sub
-            End If
-        End If
-        For Each fila As DataRow In dtDetalle.Rows
-            Dim cantidad As String = CDec(fila("Cantidad")).ToString(CultureInfo.InvariantCulture)
-            Dim estado As String = fila("Estado").ToString
-            If estado = "" Then
-                sentReparto.InsertarDetalle(codigo, CLng(fila("Venta")), CLng(Val(fila("CodProducto").ToString)), EnCarga, TextBox2.Text, "", cantidad, fila("Descripcion").ToString, UsuCodigo, EmpCodigo)
-            Else
-                Dim producto As Long = sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", fila("CodProducto").ToString, EmpCodigo)
-                sentReparto.ModificarRepartoDetalle(codigo, CStr(CodigoVenta(fila)), producto, CStr(If(estado.StartsWith("E.Compl") OrElse estado = "EC", Entregado, NoEntregado)),
-                                                    TextBox2.Text, fila("FechaEntrega").ToString, cantidad, UsuCodigo, EmpCodigo)
-            End If
-        Next
-        Mensaje("Registro grabado correctamente")
+        Dim codigo As Long = GrabarReparto(sentReparto, If(cmdGrabar.Text = "&Grabar Mod.", CLng(TextBox4.Text), 0), TextBox1.Text.Trim, CLng(TextBox3.Tag), CLng(TextBox5.Tag),
+                                           CLng(TextBox6.Tag), TextBox2.Text, dtDetalle, True)
+        If codigo = 0 Then Exit Sub
         TextBox4.Text = CStr(codigo)
         CargarDatos = True
         VerificarDatos()
@@ -112,24 +89,63 @@ Partial Public Class frmReparto
         cmdGrabar.Text = ""
     End Sub
 
-    ''' <summary>The sale of a line read back (its voucher type and number; Dsdetalle gives no code).</summary>
-    Private Function CodigoVenta(ByVal fila As DataRow) As Long
-        Dim tipo As Long = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", fila("TipoComprobante").ToString, EmpCodigo)
-        Return sentFuncion.Validar_Tabla("CODVENTA", "VENTAS", "NUMVENTA", fila("NumVenta").ToString, EmpCodigo & " AND CODCOMPROBANTE = " & tipo)
+    ''' <summary>
+    ''' Saves a run (codigo 0: a new one) and its lines: a line added on screen (no state yet) is
+    ''' inserted loading, one read back is changed (delivered or not). Its product is the code in
+    ''' CodProducto, or, where porBarra, a line read back holds its barcode there. Gives the run's
+    ''' code, 0 when it was not saved.
+    ''' </summary>
+    Friend Shared Function GrabarReparto(ByVal sentReparto As Global.SentReparto.Reparto, ByVal codigo As Long, ByVal numero As String, ByVal chofer As Long, ByVal ruta As Long,
+                                         ByVal vehiculo As Long, ByVal fecha As String, ByVal detalle As DataTable, ByVal porBarra As Boolean) As Long
+        If codigo <> 0 Then
+            If Not sentReparto.ModificarReparto(codigo, numero, chofer, ruta, vehiculo, fecha, UsuCodigo, EmpCodigo) Then
+                Mensaje("El registro no se ha modificado, vuelva a intentarlo")
+                Return 0
+            End If
+        Else
+            codigo = sentReparto.Insertar(numero, chofer, ruta, vehiculo, fecha, UsuCodigo, EmpCodigo)
+            If codigo = 0 Then
+                Mensaje("El registro no se ha grabado, vuelva a intentarlo")
+                Return 0
+            End If
+        End If
+        Dim sentFuncion As New Funcion.Funcion
+        For Each fila As DataRow In detalle.Rows
+            Dim cantidad As String = CDec(fila("Cantidad")).ToString(CultureInfo.InvariantCulture)
+            Dim estado As String = fila("Estado").ToString
+            If estado = "" Then
+                sentReparto.InsertarDetalle(codigo, CLng(fila("Venta")), CLng(Val(fila("CodProducto").ToString)), EnCarga, fecha, "", cantidad, fila("Descripcion").ToString, UsuCodigo, EmpCodigo)
+            Else
+                Dim producto As Long = If(porBarra, sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", fila("CodProducto").ToString, EmpCodigo), CLng(Val(fila("CodProducto").ToString)))
+                Dim tipo As Long = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", fila("TipoComprobante").ToString, EmpCodigo)
+                Dim venta As Long = sentFuncion.Validar_Tabla("CODVENTA", "VENTAS", "NUMVENTA", fila("NumVenta").ToString, EmpCodigo & " AND CODCOMPROBANTE = " & tipo)
+                sentReparto.ModificarRepartoDetalle(codigo, CStr(venta), producto, CStr(If(estado.StartsWith("E.Compl") OrElse estado = "EC", Entregado, NoEntregado)),
+                                                    fecha, fila("FechaEntrega").ToString, cantidad, UsuCodigo, EmpCodigo)
+            End If
+        Next
+        Mensaje("Registro grabado correctamente")
+        Return codigo
     End Function
 
     ''' <summary>Deletes the run on screen with its lines.</summary>
     Private Sub Eliminar()
-        If Val(TextBox4.Text) = 0 Then Exit Sub
-        If MsgBox("Desea eliminar el Reparto " & TextBox1.Text & "?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) <> MsgBoxResult.Yes Then Exit Sub
-        If sentReparto.Eliminar(CLng(TextBox4.Text)) Then
-            Mensaje("Registro Eliminado")
+        If EliminarReparto(sentReparto, CLng(Val(TextBox4.Text)), TextBox1.Text) Then
             CargarDatos = True
             Cancelar()
-        Else
-            Mensaje("Registro no fue Eliminado")
         End If
     End Sub
+
+    ''' <summary>Deletes a run with its lines once the user confirms; True when it was deleted.</summary>
+    Friend Shared Function EliminarReparto(ByVal sentReparto As Global.SentReparto.Reparto, ByVal codigo As Long, ByVal numero As String) As Boolean
+        If codigo = 0 Then Return False
+        If MsgBox("Desea eliminar el Reparto " & numero & "?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) <> MsgBoxResult.Yes Then Return False
+        If sentReparto.Eliminar(codigo) Then
+            Mensaje("Registro Eliminado")
+            Return True
+        End If
+        Mensaje("Registro no fue Eliminado")
+        Return False
+    End Function
 
     Private Sub Primero()
         Mover(0, False)
@@ -153,13 +169,9 @@ Partial Public Class frmReparto
     ''' </summary>
     Private Sub Mover(ByVal paso As Integer, ByVal relativo As Boolean)
         VerificarDatos()
-        Dim lista As BindingManagerBase = BindingContext(dsRecorrer, "Table")
-        If lista.Count = 0 Then Exit Sub
-        lista.Position = If(relativo, lista.Position + paso, If(paso < 0, lista.Count - 1, 0))
-        Dim cabecera As DataTable = sentReparto.DsRecorrerDescripcion(CLng(dsRecorrer.Tables(0).Rows(lista.Position)("CODREPARTO")), EmpCodigo).Tables(0)
+        Dim r As DataRow = RepartoEn(sentReparto, dsRecorrer, BindingContext(dsRecorrer, "Table"), paso, relativo)
         Limpiar()
-        If cabecera.Rows.Count = 0 Then Exit Sub
-        Dim r As DataRow = cabecera.Rows(0)
+        If r Is Nothing Then Exit Sub
         TextBox4.Text = r("CODREPARTO").ToString
         TextBox1.Text = r("NUMREPARTO").ToString
         TextBox2.Text = r("FECHAREPARTO").ToString
@@ -172,6 +184,18 @@ Partial Public Class frmReparto
         MakeStyleDetalle()
         MostrarDataGrid()
     End Sub
+
+    ''' <summary>
+    ''' The company's run reached in lista (its runs, dsRecorrer): by paso when relativo, else the first
+    ''' (0) or the last (-1), as DsRecorrerDescripcion reads it; Nothing where there is none.
+    ''' </summary>
+    Friend Shared Function RepartoEn(ByVal sentReparto As Global.SentReparto.Reparto, ByVal dsRecorrer As DataSet, ByVal lista As BindingManagerBase,
+                                     ByVal paso As Integer, ByVal relativo As Boolean) As DataRow
+        If lista.Count = 0 Then Return Nothing
+        lista.Position = If(relativo, lista.Position + paso, If(paso < 0, lista.Count - 1, 0))
+        Dim cabecera As DataTable = sentReparto.DsRecorrerDescripcion(CLng(dsRecorrer.Tables(0).Rows(lista.Position)("CODREPARTO")), EmpCodigo).Tables(0)
+        Return If(cabecera.Rows.Count = 0, Nothing, cabecera.Rows(0))
+    End Function
 
     ''' <summary>The vehicle's own driver (VEHICULOS.CODCHOFER), when it has one.</summary>
     Private Sub AsignarChofer()

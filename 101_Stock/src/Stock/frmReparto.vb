@@ -5,7 +5,7 @@ Imports BD
 Namespace stock
 Partial Public Class frmReparto
     Inherits System.Windows.Forms.Form
-    Dim sentReparto As New Reparto
+    Dim sentReparto As New Global.SentReparto.Reparto
     Dim sentFuncion As New Funcion.Funcion
     Dim dsVentas, dsDetalle As DataSet
     Dim ser As BD.ABD
