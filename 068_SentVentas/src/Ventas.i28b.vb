@@ -50,6 +50,7 @@ Partial Public Class Ventas
                          "UPDATE PRESUPUESTOVENTAS SET CODVENTAS = @VENTA WHERE CODPRESUPUESTO = @PRESUPUESTO", "@VENTA", codVenta, "@PRESUPUESTO", Val(presupuesto("CodPresupuestoVenta") & ""))
             Next
         End If
+        If dtTDJRegalo IsNot Nothing Then GuardarTarjetasRegalo(codVenta, dtTDJRegalo)
         If Val(codTicket) > 0 Then
             Escribir("UPDATE VENTAS SET CODTICKET = @TICKET WHERE CODVENTA = @VENTA UPDATE VENTASBALANZA SET ESTADO = 1 WHERE CODTICKET = @TICKET",
                      "@TICKET", Val(codTicket), "@VENTA", codVenta)

@@ -22,6 +22,8 @@ Public Class ClienteRapido
     Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
     Friend WithEvents cmdGrabar As System.Windows.Forms.Button
     Friend WithEvents cmdCancelar As System.Windows.Forms.Button
+    ' The counter screens disable it with the other boxes when they open a known customer; the dialog shows no sixth box.
+    Friend WithEvents TextBox17 As New System.Windows.Forms.TextBox
 
     Public codSucursal As Long
     Public codCobrador, codVendedor As Long

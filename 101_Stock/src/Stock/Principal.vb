@@ -419,6 +419,10 @@ Module Principal
                 If selectNodes.Attributes.GetNamedItem("key").Value = "SucDescuento" Then SucDescuento = selectNodes.Attributes.GetNamedItem("value").Value
                 If selectNodes.Attributes.GetNamedItem("key").Value = "TipoCliDescuento" Then TipoCliDescuento = selectNodes.Attributes.GetNamedItem("value").Value
                 If selectNodes.Attributes.GetNamedItem("key").Value = "LimiteDescuento" Then LimiteDescuento = selectNodes.Attributes.GetNamedItem("value").Value
+                If selectNodes.Attributes.GetNamedItem("key").Value = "compminorista" Then compminorista = selectNodes.Attributes.GetNamedItem("value").Value
+                If selectNodes.Attributes.GetNamedItem("key").Value = "compmayorista" Then compmayorista = selectNodes.Attributes.GetNamedItem("value").Value
+                If selectNodes.Attributes.GetNamedItem("key").Value = "DiasBuscador" Then DIASBUSCADOR = selectNodes.Attributes.GetNamedItem("value").Value
+                If selectNodes.Attributes.GetNamedItem("key").Value = "TopBuscador" Then TOPBUSCADOR = selectNodes.Attributes.GetNamedItem("value").Value
             End If
         Next
 

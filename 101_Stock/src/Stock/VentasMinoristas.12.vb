@@ -259,7 +259,7 @@ Partial Public Class VentasMinoristas
         TxtMoneda28.Text = Math.Floor(CDec(TxtMoneda28.Text))
         Dim peso As Decimal = TxtMoneda26.Text
         Dim cant As Decimal = TxtMoneda28.Text
-        Dim total As Decimal = Math.Round(peso * cant, CANDECIMALESCANTIDAD)
+        Dim total As Decimal = Math.Round(peso * cant, CInt(CANDECIMALESCANTIDAD))
 
         TxtMoneda30.TextoSQL(total)
 

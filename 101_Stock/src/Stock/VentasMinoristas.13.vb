@@ -206,7 +206,7 @@ Partial Public Class VentasMinoristas
             End If
 
             If pp > 0 Then
-                detalleenvase = detalleenvase & " - PP = " & System.Math.Round(pp, CANDECIMALESCANTIDAD)
+                detalleenvase = detalleenvase & " - PP = " & System.Math.Round(pp, CInt(CANDECIMALESCANTIDAD))
             End If
 
         End If

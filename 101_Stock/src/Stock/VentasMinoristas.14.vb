@@ -170,7 +170,7 @@ Partial Public Class VentasMinoristas
             End If
             If PP > 0 Then
                 ' Added only when positive, using the quantity decimal setting.
-                detallote = detallote & " - PP = " & Math.Round(PP, CANDECIMALESCANTIDAD)
+                detallote = detallote & " - PP = " & Math.Round(PP, CInt(CANDECIMALESCANTIDAD))
             End If
             ''------------------------------------------------------------------
         End If

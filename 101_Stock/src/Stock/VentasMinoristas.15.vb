@@ -144,7 +144,7 @@ Partial Public Class VentasMinoristas
 				pesterminado = 0
 			End If
 			If pesterminado > 0 Then
-				frmv = frmv & " - " & "PP = " & (Math.Round(pesterminado, CANDECIMALESCANTIDAD))
+				frmv = frmv & " - " & "PP = " & (Math.Round(pesterminado, CInt(CANDECIMALESCANTIDAD)))
 			End If
 		End If
 

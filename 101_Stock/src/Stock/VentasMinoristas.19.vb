@@ -113,7 +113,7 @@ Partial Public Class VentasMinoristas
                                 ' The QR content comes from the signed document, so it matches
                                 ' what was sent rather than what is on screen.
                                 Dim qr As String = RucConsulta.Necesito(doc)
-                                Dim img As Image = JalreNix.Funcion.getQR2(qr)
+                                Dim img As Image = funcion.GenerarQRVectorial(qr)
 
 
                                 Dim VALOR As Decimal = CDec(TxtMoneda8.Text)
@@ -197,7 +197,7 @@ Partial Public Class VentasMinoristas
                                 Dim doc As New Xml.XmlDocument
                                 doc.LoadXml(textoXml)
                                 Dim qr As String = RucConsulta.Necesito(doc)
-                                Dim img As Image = JalreNix.Funcion.getQR2(qr)
+                                Dim img As Image = funcion.GenerarQRVectorial(qr)
 
                                 Dim limiteIP As Integer = Principal.funcion.ExecuteScalar("SELECT COUNT(*) FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & codSucursalPertenece & " AND [IP] = '" & Principal.IpMaquina & "'")
                                 Dim ip_dvr As String

@@ -33,7 +33,7 @@ Partial Public Class VentasMinoristas
             ' LastIndexOf gives -1 when there is no dash. The "> 0" test below also treats a dash
             ' at index 0 as no check digit.
             Dim Numrucdv As Integer = NroRUC1.LastIndexOf("-")
-            Principal.URL = sentFuncion.Descripcion_Tabla("FAC_URL2", "VENTASCONFIG", " CODEMPRESA = " & Principal.EmpCodigo & "---AVE MARIA", , Principal.EmpCodigo)
+            Principal.URL = sentFuncion.Descripcion_Tabla("FAC_URL2", "VENTASCONFIG", " CODEMPRESA = " & Principal.EmpCodigo & "---AVE MARIA", "", Principal.EmpCodigo)
             ' The code treats 0 as "no client with this number", and that sends it to the
             ' new-client branch below.
             i = Principal.funcion.Descripcion_Tabla("CODCLIENTE", "CLIENTES", "NUMCLIENTE", TextBox2.Text, Principal.EmpCodigo)
@@ -53,7 +53,7 @@ Partial Public Class VentasMinoristas
 
                     ' Identification types "16" and "17" skip the online check.
                     If (CIVer <> "16" And CIVer <> "17") Then
-                        Principal.URL = sentFuncion.Descripcion_Tabla("FAC_URL2", "VENTASCONFIG", " CODEMPRESA = " & Principal.EmpCodigo & "---AVE MARIA", , Principal.EmpCodigo)
+                        Principal.URL = sentFuncion.Descripcion_Tabla("FAC_URL2", "VENTASCONFIG", " CODEMPRESA = " & Principal.EmpCodigo & "---AVE MARIA", "", Principal.EmpCodigo)
                         RucConsulta = New JalreNix.RucConsulta(Principal.URL)
                         rucestado = RucConsulta.EstadoRuc(RucSDV, Principal.EmpCodigo)
 
@@ -112,7 +112,7 @@ Partial Public Class VentasMinoristas
                 ' This reuses the URL read at the start of the method.
                 RucConsulta = New JalreNix.RucConsulta(Principal.URL)
                 rucestado = RucConsulta.EstadoRuc(RucSDV, Principal.EmpCodigo)
-                razonsocial = RucConsulta.RA(RucSDV, Principal.EmpCodigo)
+                razonsocial = RucConsulta.ConsultarRazonSocial(RucSDV, Principal.EmpCodigo)
                 Dim AgregarCliente As New ClienteRapido
 
                 ' An unknown number that is active or suspended opens the quick-entry dialog,
@@ -200,7 +200,7 @@ Partial Public Class VentasMinoristas
             dtDatosCliente.Rows.Clear()
             Dim NroRUC1 As String = TextBox2.Text.Trim
             Dim Numrucdv As Integer = NroRUC1.LastIndexOf("-")
-            Principal.URL = sentFuncion.Descripcion_Tabla("FAC_URL2", "VENTASCONFIG", " CODEMPRESA = " & Principal.EmpCodigo & "---AVE MARIA", , Principal.EmpCodigo)
+            Principal.URL = sentFuncion.Descripcion_Tabla("FAC_URL2", "VENTASCONFIG", " CODEMPRESA = " & Principal.EmpCodigo & "---AVE MARIA", "", Principal.EmpCodigo)
             i = Principal.funcion.Descripcion_Tabla("CODCLIENTE", "CLIENTES", "NUMCLIENTE", TextBox2.Text, Principal.EmpCodigo)
             ' This check runs before any web call. An empty URL or the literal text "NULL" both
             ' mean no service is configured.
@@ -352,7 +352,7 @@ Partial Public Class VentasMinoristas
             Dim numrucdv As Integer = NroRuc1.LastIndexOf("-")
             Dim DocRuc As String
             Dim DV As String
-            Principal.URL = sentFuncion.Descripcion_Tabla("FAC_URL2", "VENTASCONFIG", " CODEMPRESA = " & Principal.EmpCodigo & "---AVE MARIA", , Principal.EmpCodigo)
+            Principal.URL = sentFuncion.Descripcion_Tabla("FAC_URL2", "VENTASCONFIG", " CODEMPRESA = " & Principal.EmpCodigo & "---AVE MARIA", "", Principal.EmpCodigo)
             RucConsulta = New JalreNix.RucConsulta(Principal.URL)
             Dim DatosRuc As JalreNix.RucConsulta.DatosRuc
             Dim clientesrapida As New ClienteRapido

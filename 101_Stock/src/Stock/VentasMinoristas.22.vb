@@ -462,9 +462,9 @@ Partial Public Class VentasMinoristas
         ' approval. A Tag of False cancels the close.
         If cmdGrabar.Enabled = True Then
             If detVentas.Rows.Count > 0 Then
-                Texto = ""
+                Principal.Texto = ""
                 ' Texto is set before ShowDialog so the supervisor dialog has it when it opens.
-                Texto = "Cancelar Venta"
+                Principal.Texto = "Cancelar Venta"
                 sentSupervisor.ShowDialog()
                 If sentSupervisor.Tag = False Then
                     e.Cancel = True

@@ -214,13 +214,13 @@ Partial Public Class VentasMinoristas
     Private Sub IvaPredeterminado()
         Try
             Dim dsiva As New DataSet
-            Dim dtIva As New DataTable
+            Dim dtIva As New DataSet
             TextBox12.DataBindings.Clear()
             TxtMoneda22.DataBindings.Clear()
             TxtMoneda23.DataBindings.Clear()
             dsiva = funcion.Predeterminado("CODIVA", "NUMIVA", "DESIVA", "IVA", EmpCodigo, "PRIORIDAD")
             TextBox12.DataBindings.Add(New Binding("Text", dsiva, "Table.CODIVA"))
-            dtIva = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text))
+            dtIva = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", dtIva, "Table.PORCENTAJEIVA")) 'campo Text
             TxtMoneda23.DataBindings.Add(New Binding("Text", dtIva, "Table.COHEFICIENTE")) 'campo Text
             TxtMoneda22.DataBindings.Clear() 'campo Text
@@ -239,7 +239,7 @@ Partial Public Class VentasMinoristas
     Private Sub OrdenPrioridad()
         Try
             Dim dtPrioridad As New DataTable
-            dtPrioridad = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
+            dtPrioridad = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo).Tables(0)
             TextBox14.Tag = dtPrioridad.Rows(0).Item("CODPRIORIDAD")
         Catch
         Finally

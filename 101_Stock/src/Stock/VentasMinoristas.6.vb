@@ -185,7 +185,7 @@ Partial Public Class VentasMinoristas
     Public Sub VerificarDatos()
         If CargarDatos Then
             dtCodigo.Rows.Clear()
-            dtCodigo = sentVentas.DsRecorrerCodigo(Principal.EmpCodigo, 1)
+            dtCodigo = sentVentas.DsRecorrerCodigo(Principal.EmpCodigo, 1).Tables(0)
             AsignarDataBinds()
             CargarDatos = False
         End If

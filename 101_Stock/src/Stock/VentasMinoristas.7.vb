@@ -17,7 +17,7 @@ Partial Public Class VentasMinoristas
         ''RECUPERA TODOS LOS DATOS DE LA MONEDA QUE CORRESPONDE AL REGISTRO
         dtDescripcion.Rows.Clear()
         'Buscar en la base
-        dtDescripcion = DsRecorrerDescripcion(Val(TextBox1.Text.Trim))
+        dtDescripcion = sentVentas.DsRecorrerDescripcion(CLng(Val(TextBox1.Text.Trim)))
 
         ' NRO Ventas RECUPERA EL DATO DE LA BASE Y LO CARGA EN EL TEXT Ventas
         TextBox17.DataBindings.Add(New System.Windows.Forms.Binding("Text", dtDescripcion, "NUMSUCURSAL"))
@@ -281,7 +281,7 @@ Partial Public Class VentasMinoristas
         Else
             Suc = sucursalPertenece
         End If
-        detPrecio = ProductoPrecio(CodProducto, EmpCodigo, Suc)
+        detPrecio = sentVentas.ProductoPrecio(CodProducto, EmpCodigo, Suc)
         RetornarPrioridad = 0
         ' With no price rows every pass is skipped and 0 is returned. Otherwise the last pass
         ' always sets a price.

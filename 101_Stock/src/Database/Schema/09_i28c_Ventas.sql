@@ -1,0 +1,23 @@
+-- The counter sales screens (VentasMinoristas, VentasMinoristasCaja, VentasMayoristas): the columns and
+-- tables that their stock check, RUC check and gift cards (SentVentas.Ventas.i28c) read and write.
+
+-- Whether a product's stock is checked when sold, and whether it is a gift card.
+CREATE TABLE PRODUCTOS (
+    CODPRODUCTO NUMERIC(18,0) NOT NULL, CONTROLASTOCK NUMERIC(1,0), TDJREGALO NUMERIC(1,0)
+)
+GO
+-- The customer's nature (person or company) and identification type.
+CREATE TABLE CLIENTES (
+    CODCLIENTE NUMERIC(18,0) NOT NULL, NATURALEZA NUMERIC(1,0), CODIDENTIFICACION NUMERIC(18,0)
+)
+GO
+-- The gift cards of a branch, by batch (its days of validity); a sale sells one on a line.
+CREATE TABLE LOTESTARJETAS (
+    CODLOTETARJETA NUMERIC(18,0) NOT NULL PRIMARY KEY, CANTIDADDIAS INT
+)
+GO
+CREATE TABLE TARJETAREGALO (
+    CODTARJETA NUMERIC(18,0) NOT NULL PRIMARY KEY, NUMTARJETA NUMERIC(18,0), CODSUCURSAL NUMERIC(18,0), CODLOTETARJETA NUMERIC(18,0),
+    CODVENTA NUMERIC(18,0), LINEANUMERO NUMERIC(18,0), CODPRODUCTO NUMERIC(18,0), MONTO NUMERIC(18,5), DIASVEN INT, DEBITO NUMERIC(18,0)
+)
+GO
