@@ -198,11 +198,10 @@ public partial class VentasManuales
         CalcularVuelto();
     }
 
-    /// <summary>Browsing: the sale's buttons as the document screens have them, the collection's too.</summary>
+    /// <summary>Browsing: the sale's buttons as the document screens have them (a new sale too: this screen saves new ones), the collection's too.</summary>
     public void HabilitarBotones()
     {
         Pantallas.Botones(this, true);
-        cmdNuevo.Enabled = false;
         cmdAnular.Enabled = true;
         cmdCobro.Enabled = true;
         cmdAceptaFormaCobro.Enabled = false;
@@ -1764,4 +1763,23 @@ public partial class VentasManuales
             return false;
         }
     }
+
+    /// <summary>
+    /// The screen's start, as its copy Ventas_modifica's: the boxes' Enter and arrow keys joined, the
+    /// panels and browse buttons on, its tables made and emptied, the focus frame hidden.
+    /// </summary>
+    private void VentasManuales_Load(object sender, EventArgs e)
+    {
+        Principal.AsignarEventos(this);
+        Principal.AsignarEventos(Panel1);
+        CodigoLinea.Visible = true;
+        HabilitarPaneles();
+        HabilitarBotones();
+        MakeTable();
+        limpiar();
+        MoverLinea(this, false);
+        cmdModificar.Focus();
+    }
+
+    private void cmdNuevo_Click(object sender, EventArgs e) => Nuevo();
 }

@@ -284,10 +284,12 @@ public partial class VentasManuales
         TextBox35.Validated += TextBox35_Validated;
         TextBox36.Validated += TextBox36_Validated;
         cmdAceptarTarjeta.Click += cmdAceptarTarjeta_Click;
+        cmdNuevo.Click += cmdNuevo_Click;
         dgCheque.MouseUp += dgCheque_MouseUp;
         dgTarjeta.MouseUp += dgTarjeta_MouseUp;
         dgNotaCredito.MouseUp += dgNotaCredito_MouseUp;
         TabControl1.SelectedIndexChanged += TabControl1_SelectedIndexChanged;
+        Load += VentasManuales_Load;
     }
 
     private void InitializeComponent()
