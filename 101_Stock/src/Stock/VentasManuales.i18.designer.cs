@@ -3,9 +3,10 @@ namespace Stock;
 /// <summary>
 /// The manual sale screen's designer, which its files leave out: its controls (those its code names,
 /// in the places and sizes of the sale-change screen Ventas_modifica's, whose shape it has, with the
-/// containers that hold them; the retention tab, its timbrado label and the second check box, which
-/// that screen lacks, beside their like), and its start, which makes them and joins its handlers to
-/// their controls' events.
+/// containers that hold them; the retention tab, its timbrado label, the second check box and the
+/// transfers' print button, which that screen lacks, beside their like), and its start, which makes
+/// them and joins its handlers to their controls' events (a handler named after another name to the
+/// control its copy's Handles names).
 /// </summary>
 public partial class VentasManuales
 {
@@ -148,6 +149,7 @@ public partial class VentasManuales
     internal System.Windows.Forms.DataGrid dgRetencion;
     internal System.Windows.Forms.TextBox TextBox48;
     internal System.Windows.Forms.TextBox TextBox49;
+    internal System.Windows.Forms.Button cmdimpgiros;
     internal System.Windows.Forms.Label Label87;
 
     public VentasManuales()
@@ -220,6 +222,8 @@ public partial class VentasManuales
         Fecha1.Validated += Fecha1_Validated;
         TextBox6.KeyDown += TextBox6_KeyDown;
         TextBox39.KeyDown += TextBox39_KeyDown;
+        TxtMoneda1.KeyDown += txtCotizacion1_KeyDown;
+        TxtMoneda2.KeyDown += TxtCotizacion2_KeyDown;
         rbCotizacion1Compra.CheckedChanged += rbCotizacion1Compra_CheckedChanged;
         rbCotizacion1Venta.CheckedChanged += rbCotizacion1Venta_CheckedChanged;
         rbCotizacion2Compra.CheckedChanged += rbCotizacion2Compra_CheckedChanged;
@@ -238,6 +242,8 @@ public partial class VentasManuales
         TextBox4.KeyPress += TextBox4_KeyPress;
         Fecha1.KeyPress += Fecha1_KeyPress;
         TextBox6.KeyPress += TextBox6_KeyPress;
+        TxtMoneda1.KeyPress += txtCotizacion1_KeyPress;
+        TxtMoneda2.KeyPress += TxtCotizacion2_KeyPress;
         TextBox9.KeyPress += TextBox9_KeyPress;
         TextBox9.KeyDown += TextBox9_KeyDown;
         TextBox10.KeyPress += TextBox10_KeyPress;
@@ -263,6 +269,7 @@ public partial class VentasManuales
         CmdImprimir.Click += CmdImprimir_Click;
         Label31.Click += Label31_Click;
         TextBox21.TextChanged += TextBox21_TextChanged;
+        cmdimpgiros.Click += cmdimpgiros_Click;
         TextBox23.TextChanged += TextBox23_TextChanged;
         TextBox49.TextChanged += TextBox49_TextChanged;
         TextBox42.TextChanged += TextBox42_TextChanged;
@@ -475,6 +482,7 @@ public partial class VentasManuales
         TextBox48 = new System.Windows.Forms.TextBox();
         TextBox49 = new System.Windows.Forms.TextBox();
         CheckBox2 = new System.Windows.Forms.CheckBox();
+        cmdimpgiros = new System.Windows.Forms.Button();
         Label87 = new System.Windows.Forms.Label();
         SuspendLayout();
         TextBox1.Location = new System.Drawing.Point(376, 48);
@@ -1537,6 +1545,10 @@ public partial class VentasManuales
         CheckBox2.Location = new System.Drawing.Point(16, 518);
         CheckBox2.Size = new System.Drawing.Size(112, 23);
         CheckBox2.Name = "CheckBox2";
+        cmdimpgiros.Location = new System.Drawing.Point(604, 142);
+        cmdimpgiros.Size = new System.Drawing.Size(94, 23);
+        cmdimpgiros.Text = "Imprimir Giros";
+        cmdimpgiros.Name = "cmdimpgiros";
         Label87.Location = new System.Drawing.Point(302, 143);
         Label87.Size = new System.Drawing.Size(240, 20);
         Label87.Name = "Label87";
@@ -1720,6 +1732,7 @@ public partial class VentasManuales
         TabPage1.Controls.Add(TextBox48);
         TabPage1.Controls.Add(TextBox49);
         Controls.Add(CheckBox2);
+        Controls.Add(cmdimpgiros);
         Controls.Add(Label87);
         ClientSize = new System.Drawing.Size(792, 639);
         Text = "Modificación de Ventas";
