@@ -724,7 +724,6 @@ public partial class VentasManuales
             (TxtMoneda25, "Text", "IMPORTECOBRO"), (TxtMoneda27, "Text", "VUELTO"), (TextBox17, "Text", "NUMSUCURSAL"), (TextBox17, "Tag", "CODSUCURSAL"),
             (Label31, "Text", "DESSUCURSAL"), (TextBox18, "Text", "DIRENVIO"), (TextBox41, "Text", "DESUSUARIO") })
             caja.DataBindings.Add(new Binding(propiedad, dtDescripcion, campo));
-        TextBox42.Text = Label61.Text;
         string condicion = "CODCOMPROBANTE = " + Conversions.ToString(TextBox3.Tag) + " AND CODVENDEDOR";
         Principal.NroTimbrado = Principal.funcion.Descripcion_Tabla("NROTIMBRADO", "RANGOVENDEDOR", condicion, Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo));
         Principal.FechaValidez = Principal.funcion.Descripcion_Tabla("FECHAVALIDEZ", "RANGOVENDEDOR", condicion, Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo));
