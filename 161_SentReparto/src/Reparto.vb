@@ -320,7 +320,7 @@ Public Class Reparto
             ' A line is identified by run, company, sale and product together, and the sale code
             ' is sent as a text parameter.
             sql = "UPDATE REPARTODETALLE " & _
-                   "SET FECHAREPARTO = @FECHAREPARTO, FECHAENTREGA = @FECHAENTREGA, CANTIDAD = @CANTIDAD, " & _
+                   "SET CODESTADOREPARTO = @ESTADO, FECHAREPARTO = @FECHAREPARTO, FECHAENTREGA = @FECHAENTREGA, CANTIDAD = @CANTIDAD, " & _
                    " FECGRA = GETDATE () " & _
                    "WHERE CODReparto = '" & CODREPARTO & "' and CodEmpresa = " & CodEmpresa & " AND CODVENTA = @CODVENTA AND CODPRODUCTO = " & CODPRODUCTO & " "
             cmd.CommandText = sql
@@ -328,6 +328,7 @@ Public Class Reparto
             cmd.Parameters.AddWithValue("@FECHAENTREGA", If(FECHAENTREGA, ""))
             cmd.Parameters.AddWithValue("@CANTIDAD", If(CANTIDAD, ""))
             cmd.Parameters.AddWithValue("@CODVENTA", If(CODVENTA, ""))
+            cmd.Parameters.AddWithValue("@ESTADO", Val(ESTADO))
             cmd.ExecuteNonQuery()
             ' Sentencia final para grabar la transaccion
             myTrans.Commit()

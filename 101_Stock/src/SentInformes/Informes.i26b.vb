@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+﻿Imports System.Data.SqlClient
 
 Namespace SentInformes
 ''' <summary>
@@ -312,6 +312,161 @@ Partial Public Class Informes
                      "LEFT JOIN VEHICULOS V ON V.CODVEHICULO = R.CODVEHICULO LEFT JOIN CHOFERES C ON C.CODCHOFER = R.CODCHOFER LEFT JOIN RUTAS RU ON RU.CODRUTA = R.CODRUTA " &
                      "WHERE R.CODEMPRESA = @EMPRESA ORDER BY CAST(R.NUMREPARTO AS NUMERIC(10))", "Linea", "@TITULO", titulo)
     End Function
+
+#Region " Compras por cuenta y centro de costo "
+
+    ''' <summary>Compras por Cuenta y Centro de Costo, by day.</summary>
+    Public Function infResumenComprasDiarioCosto(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String,
+                                                 ByVal desCentroDesde As String, ByVal desCentroHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMonedaDesde As String,
+                                                 ByVal desMonedaHasta As String, ByVal codMoneda As Object, ByVal numMoneda As String, ByVal desMoneda As String, ByVal cotizacion As String,
+                                                 ByVal decimales As Integer, ByVal condiciones As String, ByVal desComprobanteDesde As String, ByVal desComprobanteHasta As String, ByVal modalidad As Integer,
+                                                 ByVal formato As Integer, ByVal desCuentaDesde As String, ByVal desCuentaHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                                 ByVal desDepositoDesde As String, ByVal desDepositoHasta As String) As DataSet
+        Return CuentaCosto("ComprasDiarioCosto", PeriodoDia, "", desSucursalDesde, desSucursalHasta, desProveedorDesde, desProveedorHasta, desCentroDesde,
+                           desCentroHasta, fechaDesde, fechaHasta, desMonedaDesde, desMonedaHasta, codMoneda, numMoneda, desMoneda, cotizacion, decimales,
+                           condiciones, desComprobanteDesde, desComprobanteHasta, modalidad, formato, desCuentaDesde, desCuentaHasta, desProductoDesde,
+                           desProductoHasta, desDepositoDesde, desDepositoHasta)
+    End Function
+
+    ''' <summary>The same, of the import purchases only.</summary>
+    Public Function infResumenComprasDiarioImportCosto(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String,
+                                                       ByVal desCentroDesde As String, ByVal desCentroHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMonedaDesde As String,
+                                                       ByVal desMonedaHasta As String, ByVal codMoneda As Object, ByVal numMoneda As String, ByVal desMoneda As String, ByVal cotizacion As String,
+                                                       ByVal decimales As Integer, ByVal condiciones As String, ByVal desComprobanteDesde As String, ByVal desComprobanteHasta As String, ByVal modalidad As Integer,
+                                                       ByVal formato As Integer, ByVal desCuentaDesde As String, ByVal desCuentaHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                                       ByVal desDepositoDesde As String, ByVal desDepositoHasta As String) As DataSet
+        Return CuentaCosto("ComprasDiarioCosto", PeriodoDia, Importacion, desSucursalDesde, desSucursalHasta, desProveedorDesde, desProveedorHasta, desCentroDesde,
+                           desCentroHasta, fechaDesde, fechaHasta, desMonedaDesde, desMonedaHasta, codMoneda, numMoneda, desMoneda, cotizacion, decimales,
+                           condiciones, desComprobanteDesde, desComprobanteHasta, modalidad, formato, desCuentaDesde, desCuentaHasta, desProductoDesde,
+                           desProductoHasta, desDepositoDesde, desDepositoHasta)
+    End Function
+
+    ''' <summary>Compras por Cuenta y Centro de Costo, by month.</summary>
+    Public Function infResumenComprasMensualCosto(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String,
+                                                  ByVal desCentroDesde As String, ByVal desCentroHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMonedaDesde As String,
+                                                  ByVal desMonedaHasta As String, ByVal codMoneda As Object, ByVal numMoneda As String, ByVal desMoneda As String, ByVal cotizacion As String,
+                                                  ByVal decimales As Integer, ByVal condiciones As String, ByVal desComprobanteDesde As String, ByVal desComprobanteHasta As String, ByVal modalidad As Integer,
+                                                  ByVal formato As Integer, ByVal desCuentaDesde As String, ByVal desCuentaHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                                  ByVal desDepositoDesde As String, ByVal desDepositoHasta As String) As DataSet
+        Return CuentaCosto("ComprasMensualCosto", PeriodoMes, "", desSucursalDesde, desSucursalHasta, desProveedorDesde, desProveedorHasta, desCentroDesde,
+                           desCentroHasta, fechaDesde, fechaHasta, desMonedaDesde, desMonedaHasta, codMoneda, numMoneda, desMoneda, cotizacion, decimales,
+                           condiciones, desComprobanteDesde, desComprobanteHasta, modalidad, formato, desCuentaDesde, desCuentaHasta, desProductoDesde,
+                           desProductoHasta, desDepositoDesde, desDepositoHasta)
+    End Function
+
+    ''' <summary>The same, of the import purchases only.</summary>
+    Public Function infResumenComprasMensualImportCosto(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String,
+                                                        ByVal desCentroDesde As String, ByVal desCentroHasta As String, ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMonedaDesde As String,
+                                                        ByVal desMonedaHasta As String, ByVal codMoneda As Object, ByVal numMoneda As String, ByVal desMoneda As String, ByVal cotizacion As String,
+                                                        ByVal decimales As Integer, ByVal condiciones As String, ByVal desComprobanteDesde As String, ByVal desComprobanteHasta As String, ByVal modalidad As Integer,
+                                                        ByVal formato As Integer, ByVal desCuentaDesde As String, ByVal desCuentaHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                                        ByVal desDepositoDesde As String, ByVal desDepositoHasta As String) As DataSet
+        Return CuentaCosto("ComprasMensualCosto", PeriodoMes, Importacion, desSucursalDesde, desSucursalHasta, desProveedorDesde, desProveedorHasta, desCentroDesde,
+                           desCentroHasta, fechaDesde, fechaHasta, desMonedaDesde, desMonedaHasta, codMoneda, numMoneda, desMoneda, cotizacion, decimales,
+                           condiciones, desComprobanteDesde, desComprobanteHasta, modalidad, formato, desCuentaDesde, desCuentaHasta, desProductoDesde,
+                           desProductoHasta, desDepositoDesde, desDepositoHasta)
+    End Function
+
+    ''' <summary>Compras por Cuenta y Centro de Costo, the year in detail: by month.</summary>
+    Public Function infCompraDetalleAnualCosto(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String,
+                                               ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMonedaDesde As String,
+                                               ByVal desMonedaHasta As String, ByVal codMoneda As Object, ByVal numMoneda As String, ByVal desMoneda As String, ByVal cotizacion As String,
+                                               ByVal decimales As Integer, ByVal condiciones As String, ByVal desComprobanteDesde As String, ByVal desComprobanteHasta As String, ByVal modalidad As Integer,
+                                               ByVal formato As Integer, ByVal desCuentaDesde As String, ByVal desCuentaHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                               ByVal desDepositoDesde As String, ByVal desDepositoHasta As String) As DataSet
+        Return CuentaCosto("ComprasAnualCosto", PeriodoMes, "", desSucursalDesde, desSucursalHasta, desProveedorDesde, desProveedorHasta, "", "", fechaDesde,
+                           fechaHasta, desMonedaDesde, desMonedaHasta, codMoneda, numMoneda, desMoneda, cotizacion, decimales, condiciones, desComprobanteDesde,
+                           desComprobanteHasta, modalidad, formato, desCuentaDesde, desCuentaHasta, desProductoDesde, desProductoHasta, desDepositoDesde,
+                           desDepositoHasta)
+    End Function
+
+    ''' <summary>The same, of the import purchases only.</summary>
+    Public Function infCompraDetalleAnualCostoImport(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String,
+                                                     ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMonedaDesde As String,
+                                                     ByVal desMonedaHasta As String, ByVal codMoneda As Object, ByVal numMoneda As String, ByVal desMoneda As String, ByVal cotizacion As String,
+                                                     ByVal decimales As Integer, ByVal condiciones As String, ByVal desComprobanteDesde As String, ByVal desComprobanteHasta As String, ByVal modalidad As Integer,
+                                                     ByVal formato As Integer, ByVal desCuentaDesde As String, ByVal desCuentaHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                                     ByVal desDepositoDesde As String, ByVal desDepositoHasta As String) As DataSet
+        Return CuentaCosto("ComprasAnualCosto", PeriodoMes, Importacion, desSucursalDesde, desSucursalHasta, desProveedorDesde, desProveedorHasta, "", "", fechaDesde,
+                           fechaHasta, desMonedaDesde, desMonedaHasta, codMoneda, numMoneda, desMoneda, cotizacion, decimales, condiciones, desComprobanteDesde,
+                           desComprobanteHasta, modalidad, formato, desCuentaDesde, desCuentaHasta, desProductoDesde, desProductoHasta, desDepositoDesde,
+                           desDepositoHasta)
+    End Function
+
+    ''' <summary>Compras por Cuenta y Centro de Costo, the year in summary: by year.</summary>
+    Public Function infCompraResumenAnualCosto(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String,
+                                               ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMonedaDesde As String,
+                                               ByVal desMonedaHasta As String, ByVal codMoneda As Object, ByVal numMoneda As String, ByVal desMoneda As String, ByVal cotizacion As String,
+                                               ByVal decimales As Integer, ByVal condiciones As String, ByVal desComprobanteDesde As String, ByVal desComprobanteHasta As String, ByVal modalidad As Integer,
+                                               ByVal formato As Integer, ByVal desCuentaDesde As String, ByVal desCuentaHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                               ByVal desDepositoDesde As String, ByVal desDepositoHasta As String) As DataSet
+        Return CuentaCosto("ComprasAnualCosto", PeriodoAnio, "", desSucursalDesde, desSucursalHasta, desProveedorDesde, desProveedorHasta, "", "", fechaDesde,
+                           fechaHasta, desMonedaDesde, desMonedaHasta, codMoneda, numMoneda, desMoneda, cotizacion, decimales, condiciones, desComprobanteDesde,
+                           desComprobanteHasta, modalidad, formato, desCuentaDesde, desCuentaHasta, desProductoDesde, desProductoHasta, desDepositoDesde,
+                           desDepositoHasta)
+    End Function
+
+    ''' <summary>The same, of the import purchases only.</summary>
+    Public Function infCompraResumenAnualCostoImport(ByVal desSucursalDesde As String, ByVal desSucursalHasta As String, ByVal desProveedorDesde As String, ByVal desProveedorHasta As String,
+                                                     ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMonedaDesde As String,
+                                                     ByVal desMonedaHasta As String, ByVal codMoneda As Object, ByVal numMoneda As String, ByVal desMoneda As String, ByVal cotizacion As String,
+                                                     ByVal decimales As Integer, ByVal condiciones As String, ByVal desComprobanteDesde As String, ByVal desComprobanteHasta As String, ByVal modalidad As Integer,
+                                                     ByVal formato As Integer, ByVal desCuentaDesde As String, ByVal desCuentaHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                                     ByVal desDepositoDesde As String, ByVal desDepositoHasta As String) As DataSet
+        Return CuentaCosto("ComprasAnualCosto", PeriodoAnio, Importacion, desSucursalDesde, desSucursalHasta, desProveedorDesde, desProveedorHasta, "", "",
+                           fechaDesde, fechaHasta, desMonedaDesde, desMonedaHasta, codMoneda, numMoneda, desMoneda, cotizacion, decimales, condiciones,
+                           desComprobanteDesde, desComprobanteHasta, modalidad, formato, desCuentaDesde, desCuentaHasta, desProductoDesde, desProductoHasta,
+                           desDepositoDesde, desDepositoHasta)
+    End Function
+
+    ''' <summary>The import purchases only (COMPRAS.IMPORTACION).</summary>
+    Private Const Importacion As String = " AND ISNULL(C.IMPORTACION, 0) = 1 "
+    ''' <summary>The periods of the listing: its text (PERIODO) and the number that orders it (ORDEN).</summary>
+    Private Const PeriodoDia As String = "CONVERT(VARCHAR(10), C.FECHACOMPRA, 103)|YEAR(C.FECHACOMPRA) * 10000 + MONTH(C.FECHACOMPRA) * 100 + DAY(C.FECHACOMPRA)"
+    Private Const PeriodoMes As String = "RIGHT('0' + CAST(MONTH(C.FECHACOMPRA) AS VARCHAR(2)), 2) + '/' + CAST(YEAR(C.FECHACOMPRA) AS VARCHAR(4))|YEAR(C.FECHACOMPRA) * 100 + MONTH(C.FECHACOMPRA)"
+    Private Const PeriodoAnio As String = "CAST(YEAR(C.FECHACOMPRA) AS VARCHAR(4))|YEAR(C.FECHACOMPRA)"
+
+    ''' <summary>
+    ''' The purchases in force of condiciones (C COMPRAS, S its branch, D the line's deposit, PR, M, TC, P the
+    ''' product, R its TIPORUBRO, PL the purchase's debit account CUENTADEBE, CC its cost centre) by account,
+    ''' cost centre and period (periodo: its text and order, "|" between): the quantity and the amount in
+    ''' the currency chosen (codMoneda; another currency's at the purchase's rate over cotizacion), rounded
+    ''' to decimales. In detail (formato 0) a row for each purchase and product; summed up (1) one for each
+    ''' account, centre and period. The ranges typed head each row; importacion adds the import purchases' condition.
+    ''' </summary>
+    Private Function CuentaCosto(ByVal tabla As String, ByVal periodo As String, ByVal importacion As String, ByVal desSucursalDesde As String, ByVal desSucursalHasta As String,
+                                 ByVal desProveedorDesde As String, ByVal desProveedorHasta As String, ByVal desCentroDesde As String, ByVal desCentroHasta As String,
+                                 ByVal fechaDesde As String, ByVal fechaHasta As String, ByVal desMonedaDesde As String, ByVal desMonedaHasta As String, ByVal codMoneda As Object,
+                                 ByVal numMoneda As String, ByVal desMoneda As String, ByVal cotizacion As String, ByVal decimales As Integer, ByVal condiciones As String, ByVal desComprobanteDesde As String, ByVal desComprobanteHasta As String, ByVal modalidad As Integer,
+                                 ByVal formato As Integer, ByVal desCuentaDesde As String, ByVal desCuentaHasta As String, ByVal desProductoDesde As String, ByVal desProductoHasta As String,
+                                 ByVal desDepositoDesde As String, ByVal desDepositoHasta As String) As DataSet
+        Dim cambio As Decimal
+        If Not Decimal.TryParse(cotizacion, Globalization.NumberStyles.Number, Globalization.CultureInfo.CurrentCulture, cambio) OrElse cambio <= 0 Then cambio = 1
+        Dim texto As String = periodo.Split("|"c)(0), orden As String = periodo.Split("|"c)(1)
+        Dim detalle As String() = If(formato = 0, "RTRIM(PR.NUMPROVEEDOR) + ' ' + RTRIM(ISNULL(PR.NOMBRE, '')) + ' ' + RTRIM(ISNULL(PR.APELLIDO, ''))|RTRIM(ISNULL(TC.DESCOMPROBANTE, ''))|RTRIM(C.NUMCOMPRA)|RTRIM(P.CODIGOBARRA)|RTRIM(P.DESPRODUCTO)",
+                                        "''|''|''|''|''").Split("|"c)
+        Dim columnas As String = "RTRIM(ISNULL(PL.NUMPLANCUENTA, '')), RTRIM(ISNULL(PL.DESPLANCUENTA, '')), RTRIM(ISNULL(CC.NUMCENTRO, '')), RTRIM(ISNULL(CC.DESCENTRO, '')), " &
+                                 texto & ", " & orden & If(formato = 0, ", " & String.Join(", ", detalle), "")
+        Return LlenarInforme(tabla, "SELECT RTRIM(ISNULL(PL.NUMPLANCUENTA, '')) AS NUMCUENTA, RTRIM(ISNULL(PL.DESPLANCUENTA, '')) AS CUENTA, RTRIM(ISNULL(CC.NUMCENTRO, '')) AS NUMCENTRO, " &
+            "RTRIM(ISNULL(CC.DESCENTRO, '')) AS CENTRO, " & texto & " AS PERIODO, " & orden & " AS ORDEN, " & detalle(0) & " AS PROVEEDOR, " & detalle(1) & " AS COMPROBANTE, " &
+            detalle(2) & " AS NUMCOMPRA, " & detalle(3) & " AS CODIGOBARRA, " & detalle(4) & " AS DESPRODUCTO, SUM(ISNULL(CD.CANTIDADCOMPRA, 0)) AS CANTIDAD, " &
+            "ROUND(SUM(CASE WHEN C.CODMONEDA = @MONEDA THEN ISNULL(CD.CANTIDADCOMPRA, 0) * ISNULL(CD.COSTOUNITARIO, 0) " &
+            "ELSE ISNULL(CD.CANTIDADCOMPRA, 0) * ISNULL(CD.COSTOUNITARIO, 0) * ISNULL(C.COTIZACION1, 1) / @COTIZACION END), " & decimales & ") AS IMPORTE " &
+            "FROM COMPRAS C INNER JOIN COMPRASDETALLE CD ON CD.CODCOMPRA = C.CODCOMPRA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = CD.CODPRODUCTO " &
+            "INNER JOIN PROVEEDOR PR ON PR.CODPROVEEDOR = C.CODPROVEEDOR INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL " &
+            "LEFT JOIN SUCURSAL D ON D.CODSUCURSAL = CD.CODSUCURSAL LEFT JOIN MONEDA M ON M.CODMONEDA = C.CODMONEDA " &
+            "LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = C.CODCOMPROBANTE LEFT JOIN TIPORUBRO R ON R.CODTIPORUBRO = P.CODTIPORUBRO " &
+            "LEFT JOIN PLANCUENTAS PL ON PL.CODPLANCUENTA = C.CUENTADEBE LEFT JOIN CENTROCOSTO CC ON CC.CODCENTRO = C.CODCENTRO " &
+            "WHERE C.CODEMPRESA = @EMPRESA AND ISNULL(C.ESTADO, 0) = 0 " & condiciones & importacion & " GROUP BY " & columnas & " ORDER BY NUMCUENTA, NUMCENTRO, ORDEN",
+            "@MONEDA", Val(CStr(If(codMoneda, 0))), "@COTIZACION", cambio, "SUCURSALDESDE", desSucursalDesde, "SUCURSALHASTA", desSucursalHasta,
+            "PROVEEDORDESDE", desProveedorDesde, "PROVEEDORHASTA", desProveedorHasta, "CENTRODESDE", desCentroDesde, "CENTROHASTA", desCentroHasta,
+            "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta, "MONEDADESDE", desMonedaDesde, "MONEDAHASTA", desMonedaHasta, "NUMMONEDA", numMoneda,
+            "MONEDA", desMoneda, "COTIZACION", cotizacion, "COMPROBANTEDESDE", desComprobanteDesde, "COMPROBANTEHASTA", desComprobanteHasta,
+            "MODALIDAD", modalidad, "CUENTADESDE", desCuentaDesde, "CUENTAHASTA", desCuentaHasta, "PRODUCTODESDE", desProductoDesde,
+            "PRODUCTOHASTA", desProductoHasta, "DEPOSITODESDE", desDepositoDesde, "DEPOSITOHASTA", desDepositoHasta)
+    End Function
+
+#End Region
 
 End Class
 End Namespace

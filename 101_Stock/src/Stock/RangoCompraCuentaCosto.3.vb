@@ -294,7 +294,7 @@ Partial Public Class RangoCompraCuentaCosto
     ''' Key code 38 is Up and 40 is Down. The vertical order is TextBox6, TextBox8, TextBox9,
     ''' TextBox14, TextBox15, TextBox7.
     ''' </summary>
-    Private Sub TextBox8_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub TextBox8_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox8.KeyDown
         Select Case e.KeyCode
             Case 38
                 TextBox6.Focus()
@@ -307,7 +307,7 @@ Partial Public Class RangoCompraCuentaCosto
     ''' Backspace (8), Enter (13) and * are accepted. Any other key is zeroed and then swallowed
     ''' through e.Handled.
     ''' </summary>
-    Private Sub TextBox8_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox8_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox8.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         Dim permitidos As Object
         permitidos = "abcdefghijklmnñopqrstuvwxyzABCDEFGHIJKLMNÑOPQRSTUVWXYZáéíóúÁÉÍÓÚ/&#@0123456789" & Chr(08) & Chr(13) & " *"
@@ -342,7 +342,7 @@ Partial Public Class RangoCompraCuentaCosto
         End If
     End Sub
 
-    Private Sub TextBox9_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub TextBox9_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox9.KeyDown
         Select Case e.KeyCode
             Case 38
                 TextBox8.Focus()
@@ -350,7 +350,7 @@ Partial Public Class RangoCompraCuentaCosto
                 TextBox14.Focus()
         End Select
     End Sub
-    Private Sub TextBox9_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox9_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox9.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         Dim permitidos As Object
         permitidos = "abcdefghijklmnñopqrstuvwxyzABCDEFGHIJKLMNÑOPQRSTUVWXYZáéíóúÁÉÍÓÚ/&#@0123456789" & Chr(08) & Chr(13) & " *"
@@ -383,7 +383,7 @@ Partial Public Class RangoCompraCuentaCosto
     ''' shows a message and empties the box, so that bound drops out of the filter. An empty box
     ''' just clears the description.
     ''' </summary>
-    Private Sub TextBox8_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox8_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox8.Validated
         If TextBox8.Text.Trim.Length > 0 Then
             If funcion.Validar_Tabla("CODCENTRO", "CENTROCOSTO", "NUMCENTRO", TextBox8.Text, EmpCodigo) = False Then
                 Label32.Text = ""
@@ -397,7 +397,7 @@ Partial Public Class RangoCompraCuentaCosto
             Label32.Text = ""
         End If
     End Sub
-    Private Sub TextBox9_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox9_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox9.Validated
         If TextBox9.Text.Trim.Length > 0 Then
             If funcion.Validar_Tabla("CODCENTRO", "CENTROCOSTO", "NUMCENTRO", TextBox9.Text, EmpCodigo) = False Then
                 Label30.Text = ""

@@ -2,6 +2,46 @@ Namespace Stock
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class RangoCompraCuentaCosto
 
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents TextBox9 As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents FlatRadioButton1 As vbWindowsUI.FlatRadioButton
+    Friend WithEvents FlatRadioButton2 As vbWindowsUI.FlatRadioButton
+    Friend WithEvents FlatRadioButton3 As vbWindowsUI.FlatRadioButton
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents FlatRadioButton4 As vbWindowsUI.FlatRadioButton
+    Friend WithEvents FlatRadioButton5 As vbWindowsUI.FlatRadioButton
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents FlatRadioButton6 As vbWindowsUI.FlatRadioButton
+    Friend WithEvents FlatRadioButton7 As vbWindowsUI.FlatRadioButton
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents Tool As System.Windows.Forms.ToolTip
+
     Private components As System.ComponentModel.IContainer
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
@@ -52,6 +92,45 @@ Partial Class RangoCompraCuentaCosto
         Me.Label40 = New System.Windows.Forms.Label()
         Me.Label41 = New System.Windows.Forms.Label()
         Me.cmdMostrar = New System.Windows.Forms.Button()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.Label11 = New System.Windows.Forms.Label()
+        Me.Label12 = New System.Windows.Forms.Label()
+        Me.Label13 = New System.Windows.Forms.Label()
+        Me.Label14 = New System.Windows.Forms.Label()
+        Me.Label16 = New System.Windows.Forms.Label()
+        Me.Label20 = New System.Windows.Forms.Label()
+        Me.Label22 = New System.Windows.Forms.Label()
+        Me.Label25 = New System.Windows.Forms.Label()
+        Me.Label26 = New System.Windows.Forms.Label()
+        Me.Label27 = New System.Windows.Forms.Label()
+        Me.Label29 = New System.Windows.Forms.Label()
+        Me.Label30 = New System.Windows.Forms.Label()
+        Me.Label31 = New System.Windows.Forms.Label()
+        Me.Label32 = New System.Windows.Forms.Label()
+        Me.Label33 = New System.Windows.Forms.Label()
+        Me.Label35 = New System.Windows.Forms.Label()
+        Me.Label36 = New System.Windows.Forms.Label()
+        Me.Label37 = New System.Windows.Forms.Label()
+        Me.Label38 = New System.Windows.Forms.Label()
+        Me.Label39 = New System.Windows.Forms.Label()
+        Me.TextBox9 = New System.Windows.Forms.TextBox()
+        Me.CheckBox1 = New System.Windows.Forms.CheckBox()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.FlatRadioButton1 = New vbWindowsUI.FlatRadioButton()
+        Me.FlatRadioButton2 = New vbWindowsUI.FlatRadioButton()
+        Me.FlatRadioButton3 = New vbWindowsUI.FlatRadioButton()
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox()
+        Me.FlatRadioButton4 = New vbWindowsUI.FlatRadioButton()
+        Me.FlatRadioButton5 = New vbWindowsUI.FlatRadioButton()
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox()
+        Me.FlatRadioButton6 = New vbWindowsUI.FlatRadioButton()
+        Me.FlatRadioButton7 = New vbWindowsUI.FlatRadioButton()
+        Me.GroupBox4 = New System.Windows.Forms.GroupBox()
+        Me.Tool = New System.Windows.Forms.ToolTip(Me.components)
         Me.SuspendLayout()
         '
         'TextBox8
@@ -315,7 +394,7 @@ Partial Class RangoCompraCuentaCosto
         '
         'FlatRadioButton8
         '
-        Me.FlatRadioButton8.Location = New System.Drawing.Point(662, 152)
+        Me.FlatRadioButton8.Location = New System.Drawing.Point(10, 20)
         Me.FlatRadioButton8.Name = "FlatRadioButton8"
         Me.FlatRadioButton8.Size = New System.Drawing.Size(120, 22)
         Me.FlatRadioButton8.TabIndex = 35
@@ -323,7 +402,7 @@ Partial Class RangoCompraCuentaCosto
         '
         'FlatRadioButton9
         '
-        Me.FlatRadioButton9.Location = New System.Drawing.Point(12, 180)
+        Me.FlatRadioButton9.Location = New System.Drawing.Point(10, 44)
         Me.FlatRadioButton9.Name = "FlatRadioButton9"
         Me.FlatRadioButton9.Size = New System.Drawing.Size(120, 22)
         Me.FlatRadioButton9.TabIndex = 36
@@ -396,9 +475,321 @@ Partial Class RangoCompraCuentaCosto
         Me.MonthCalendar1.Size = New System.Drawing.Size(770, 160)
         Me.MonthCalendar1.TabIndex = 45
         '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(12, 410)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(120, 22)
+        Me.Label1.TabIndex = 46
+        Me.Label1.Text = "Label1"
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(142, 410)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(120, 22)
+        Me.Label2.TabIndex = 47
+        Me.Label2.Text = "Label2"
+        '
+        'Label3
+        '
+        Me.Label3.Location = New System.Drawing.Point(272, 410)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(120, 22)
+        Me.Label3.TabIndex = 48
+        Me.Label3.Text = "Label3"
+        '
+        'Label4
+        '
+        Me.Label4.Location = New System.Drawing.Point(402, 410)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(120, 22)
+        Me.Label4.TabIndex = 49
+        Me.Label4.Text = "Label4"
+        '
+        'Label9
+        '
+        Me.Label9.Location = New System.Drawing.Point(532, 410)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(120, 22)
+        Me.Label9.TabIndex = 50
+        Me.Label9.Text = "Label9"
+        '
+        'Label11
+        '
+        Me.Label11.Location = New System.Drawing.Point(662, 410)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(120, 22)
+        Me.Label11.TabIndex = 51
+        Me.Label11.Text = "Label11"
+        '
+        'Label12
+        '
+        Me.Label12.Location = New System.Drawing.Point(12, 438)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(120, 22)
+        Me.Label12.TabIndex = 52
+        Me.Label12.Text = "Label12"
+        '
+        'Label13
+        '
+        Me.Label13.Location = New System.Drawing.Point(142, 438)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(120, 22)
+        Me.Label13.TabIndex = 53
+        Me.Label13.Text = "Label13"
+        '
+        'Label14
+        '
+        Me.Label14.Location = New System.Drawing.Point(272, 438)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(120, 22)
+        Me.Label14.TabIndex = 54
+        Me.Label14.Text = "Label14"
+        '
+        'Label16
+        '
+        Me.Label16.Location = New System.Drawing.Point(402, 438)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(120, 22)
+        Me.Label16.TabIndex = 55
+        Me.Label16.Text = "Label16"
+        '
+        'Label20
+        '
+        Me.Label20.Location = New System.Drawing.Point(532, 438)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(120, 22)
+        Me.Label20.TabIndex = 56
+        Me.Label20.Text = "Label20"
+        '
+        'Label22
+        '
+        Me.Label22.Location = New System.Drawing.Point(662, 438)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(120, 22)
+        Me.Label22.TabIndex = 57
+        Me.Label22.Text = "Label22"
+        '
+        'Label25
+        '
+        Me.Label25.Location = New System.Drawing.Point(12, 466)
+        Me.Label25.Name = "Label25"
+        Me.Label25.Size = New System.Drawing.Size(120, 22)
+        Me.Label25.TabIndex = 58
+        Me.Label25.Text = "Label25"
+        '
+        'Label26
+        '
+        Me.Label26.Location = New System.Drawing.Point(142, 466)
+        Me.Label26.Name = "Label26"
+        Me.Label26.Size = New System.Drawing.Size(120, 22)
+        Me.Label26.TabIndex = 59
+        Me.Label26.Text = "Label26"
+        '
+        'Label27
+        '
+        Me.Label27.Location = New System.Drawing.Point(272, 466)
+        Me.Label27.Name = "Label27"
+        Me.Label27.Size = New System.Drawing.Size(120, 22)
+        Me.Label27.TabIndex = 60
+        Me.Label27.Text = "Label27"
+        '
+        'Label29
+        '
+        Me.Label29.Location = New System.Drawing.Point(402, 466)
+        Me.Label29.Name = "Label29"
+        Me.Label29.Size = New System.Drawing.Size(120, 22)
+        Me.Label29.TabIndex = 61
+        Me.Label29.Text = "Label29"
+        '
+        'Label30
+        '
+        Me.Label30.Location = New System.Drawing.Point(532, 466)
+        Me.Label30.Name = "Label30"
+        Me.Label30.Size = New System.Drawing.Size(120, 22)
+        Me.Label30.TabIndex = 62
+        Me.Label30.Text = "Label30"
+        '
+        'Label31
+        '
+        Me.Label31.Location = New System.Drawing.Point(662, 466)
+        Me.Label31.Name = "Label31"
+        Me.Label31.Size = New System.Drawing.Size(120, 22)
+        Me.Label31.TabIndex = 63
+        Me.Label31.Text = "Label31"
+        '
+        'Label32
+        '
+        Me.Label32.Location = New System.Drawing.Point(12, 494)
+        Me.Label32.Name = "Label32"
+        Me.Label32.Size = New System.Drawing.Size(120, 22)
+        Me.Label32.TabIndex = 64
+        Me.Label32.Text = "Label32"
+        '
+        'Label33
+        '
+        Me.Label33.Location = New System.Drawing.Point(142, 494)
+        Me.Label33.Name = "Label33"
+        Me.Label33.Size = New System.Drawing.Size(120, 22)
+        Me.Label33.TabIndex = 65
+        Me.Label33.Text = "Label33"
+        '
+        'Label35
+        '
+        Me.Label35.Location = New System.Drawing.Point(272, 494)
+        Me.Label35.Name = "Label35"
+        Me.Label35.Size = New System.Drawing.Size(120, 22)
+        Me.Label35.TabIndex = 66
+        Me.Label35.Text = "Label35"
+        '
+        'Label36
+        '
+        Me.Label36.Location = New System.Drawing.Point(402, 494)
+        Me.Label36.Name = "Label36"
+        Me.Label36.Size = New System.Drawing.Size(120, 22)
+        Me.Label36.TabIndex = 67
+        Me.Label36.Text = "Label36"
+        '
+        'Label37
+        '
+        Me.Label37.Location = New System.Drawing.Point(532, 494)
+        Me.Label37.Name = "Label37"
+        Me.Label37.Size = New System.Drawing.Size(120, 22)
+        Me.Label37.TabIndex = 68
+        Me.Label37.Text = "Label37"
+        '
+        'Label38
+        '
+        Me.Label38.Location = New System.Drawing.Point(662, 494)
+        Me.Label38.Name = "Label38"
+        Me.Label38.Size = New System.Drawing.Size(120, 22)
+        Me.Label38.TabIndex = 69
+        Me.Label38.Text = "Label38"
+        '
+        'Label39
+        '
+        Me.Label39.Location = New System.Drawing.Point(12, 522)
+        Me.Label39.Name = "Label39"
+        Me.Label39.Size = New System.Drawing.Size(120, 22)
+        Me.Label39.TabIndex = 70
+        Me.Label39.Text = "Label39"
+        '
+        'TextBox9
+        '
+        Me.TextBox9.Location = New System.Drawing.Point(12, 656)
+        Me.TextBox9.Name = "TextBox9"
+        Me.TextBox9.Size = New System.Drawing.Size(120, 22)
+        Me.TextBox9.TabIndex = 71
+        '
+        'CheckBox1
+        '
+        Me.CheckBox1.Location = New System.Drawing.Point(142, 656)
+        Me.CheckBox1.Name = "CheckBox1"
+        Me.CheckBox1.Size = New System.Drawing.Size(250, 22)
+        Me.CheckBox1.TabIndex = 72
+        Me.CheckBox1.Text = "Importación"
+        '
+        'FlatRadioButton1
+        '
+        Me.FlatRadioButton1.Location = New System.Drawing.Point(10, 20)
+        Me.FlatRadioButton1.Name = "FlatRadioButton1"
+        Me.FlatRadioButton1.Size = New System.Drawing.Size(160, 22)
+        Me.FlatRadioButton1.TabIndex = 73
+        Me.FlatRadioButton1.Text = "FlatRadioButton1"
+        '
+        'FlatRadioButton2
+        '
+        Me.FlatRadioButton2.Location = New System.Drawing.Point(10, 44)
+        Me.FlatRadioButton2.Name = "FlatRadioButton2"
+        Me.FlatRadioButton2.Size = New System.Drawing.Size(160, 22)
+        Me.FlatRadioButton2.TabIndex = 74
+        Me.FlatRadioButton2.Text = "FlatRadioButton2"
+        '
+        'FlatRadioButton3
+        '
+        Me.FlatRadioButton3.Location = New System.Drawing.Point(10, 68)
+        Me.FlatRadioButton3.Name = "FlatRadioButton3"
+        Me.FlatRadioButton3.Size = New System.Drawing.Size(160, 22)
+        Me.FlatRadioButton3.TabIndex = 75
+        Me.FlatRadioButton3.Text = "FlatRadioButton3"
+        '
+        'FlatRadioButton4
+        '
+        Me.FlatRadioButton4.Location = New System.Drawing.Point(10, 20)
+        Me.FlatRadioButton4.Name = "FlatRadioButton4"
+        Me.FlatRadioButton4.Size = New System.Drawing.Size(160, 22)
+        Me.FlatRadioButton4.TabIndex = 76
+        Me.FlatRadioButton4.Text = "FlatRadioButton4"
+        '
+        'FlatRadioButton5
+        '
+        Me.FlatRadioButton5.Location = New System.Drawing.Point(10, 44)
+        Me.FlatRadioButton5.Name = "FlatRadioButton5"
+        Me.FlatRadioButton5.Size = New System.Drawing.Size(160, 22)
+        Me.FlatRadioButton5.TabIndex = 77
+        Me.FlatRadioButton5.Text = "FlatRadioButton5"
+        '
+        'FlatRadioButton6
+        '
+        Me.FlatRadioButton6.Location = New System.Drawing.Point(10, 20)
+        Me.FlatRadioButton6.Name = "FlatRadioButton6"
+        Me.FlatRadioButton6.Size = New System.Drawing.Size(160, 22)
+        Me.FlatRadioButton6.TabIndex = 78
+        Me.FlatRadioButton6.Text = "FlatRadioButton6"
+        '
+        'FlatRadioButton7
+        '
+        Me.FlatRadioButton7.Location = New System.Drawing.Point(10, 44)
+        Me.FlatRadioButton7.Name = "FlatRadioButton7"
+        Me.FlatRadioButton7.Size = New System.Drawing.Size(160, 22)
+        Me.FlatRadioButton7.TabIndex = 79
+        Me.FlatRadioButton7.Text = "FlatRadioButton7"
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.FlatRadioButton1)
+        Me.GroupBox1.Controls.Add(Me.FlatRadioButton2)
+        Me.GroupBox1.Controls.Add(Me.FlatRadioButton3)
+        Me.GroupBox1.Location = New System.Drawing.Point(12, 550)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(190, 100)
+        Me.GroupBox1.TabIndex = 80
+        Me.GroupBox1.Text = "GroupBox1"
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Controls.Add(Me.FlatRadioButton4)
+        Me.GroupBox2.Controls.Add(Me.FlatRadioButton5)
+        Me.GroupBox2.Location = New System.Drawing.Point(207, 550)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(190, 100)
+        Me.GroupBox2.TabIndex = 81
+        Me.GroupBox2.Text = "GroupBox2"
+        '
+        'GroupBox3
+        '
+        Me.GroupBox3.Controls.Add(Me.FlatRadioButton6)
+        Me.GroupBox3.Controls.Add(Me.FlatRadioButton7)
+        Me.GroupBox3.Location = New System.Drawing.Point(402, 550)
+        Me.GroupBox3.Name = "GroupBox3"
+        Me.GroupBox3.Size = New System.Drawing.Size(190, 100)
+        Me.GroupBox3.TabIndex = 82
+        Me.GroupBox3.Text = "GroupBox3"
+        '
+        'GroupBox4
+        '
+        Me.GroupBox4.Controls.Add(Me.FlatRadioButton8)
+        Me.GroupBox4.Controls.Add(Me.FlatRadioButton9)
+        Me.GroupBox4.Location = New System.Drawing.Point(597, 550)
+        Me.GroupBox4.Name = "GroupBox4"
+        Me.GroupBox4.Size = New System.Drawing.Size(190, 100)
+        Me.GroupBox4.TabIndex = 83
+        Me.GroupBox4.Text = "GroupBox4"
+        '
         'rangocompracuentacosto
         '
-        Me.ClientSize = New System.Drawing.Size(792, 414)
+        Me.ClientSize = New System.Drawing.Size(792, 690)
         Me.Controls.Add(Me.TextBox8)
         Me.Controls.Add(Me.TextBox15)
         Me.Controls.Add(Me.TextBox16)
@@ -434,8 +825,6 @@ Partial Class RangoCompraCuentaCosto
         Me.Controls.Add(Me.Label28)
         Me.Controls.Add(Me.BottomRightColor)
         Me.Controls.Add(Me.cmdLimpiar)
-        Me.Controls.Add(Me.FlatRadioButton8)
-        Me.Controls.Add(Me.FlatRadioButton9)
         Me.Controls.Add(Me.PictureBox1)
         Me.Controls.Add(Me.PictureBox2)
         Me.Controls.Add(Me.TextBox14)
@@ -446,6 +835,37 @@ Partial Class RangoCompraCuentaCosto
         Me.Controls.Add(Me.cmdMostrar)
         Me.Controls.Add(Me.MonthCalendar1)
         Me.Name = "RangoCompraCuentaCosto"
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label9)
+        Me.Controls.Add(Me.Label11)
+        Me.Controls.Add(Me.Label12)
+        Me.Controls.Add(Me.Label13)
+        Me.Controls.Add(Me.Label14)
+        Me.Controls.Add(Me.Label16)
+        Me.Controls.Add(Me.Label20)
+        Me.Controls.Add(Me.Label22)
+        Me.Controls.Add(Me.Label25)
+        Me.Controls.Add(Me.Label26)
+        Me.Controls.Add(Me.Label27)
+        Me.Controls.Add(Me.Label29)
+        Me.Controls.Add(Me.Label30)
+        Me.Controls.Add(Me.Label31)
+        Me.Controls.Add(Me.Label32)
+        Me.Controls.Add(Me.Label33)
+        Me.Controls.Add(Me.Label35)
+        Me.Controls.Add(Me.Label36)
+        Me.Controls.Add(Me.Label37)
+        Me.Controls.Add(Me.Label38)
+        Me.Controls.Add(Me.Label39)
+        Me.Controls.Add(Me.TextBox9)
+        Me.Controls.Add(Me.CheckBox1)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.GroupBox2)
+        Me.Controls.Add(Me.GroupBox3)
+        Me.Controls.Add(Me.GroupBox4)
         Me.Text = "RangoCompraCuentaCosto"
         Me.ResumeLayout(False)
     End Sub
