@@ -86,6 +86,17 @@ Partial Public Class Informes
         ImprimirTicket_NUEVO(impresora, codVenta, codSucursal, "", canDecimales, codEmpresa, "0", "", "", "", "", texto:=texto)
     End Sub
 
+    ''' <summary>
+    ''' The sale-with-collection screen's ticket (VentasCobro): ImprimirTicket_NUEVO with the collector, the change,
+    ''' the port and the timbrado that the screen hands in, the branch's point's (DETPC) timbrado and validity
+    ''' first. The price list, the user and whether the sale is on credit are not printed.
+    ''' </summary>
+    Public Sub ImprimirBoletaVenta(ByVal impresora As String, ByVal codVenta As Long, ByVal codSucursal As Long, ByVal cobrador As String, ByVal canDecimales As Integer,
+                                   ByVal codEmpresa As Long, ByVal lista As String, ByVal vuelto As String, ByVal puerto As String, ByVal nroTimbrado As String,
+                                   ByVal timbradoDetpc As String, ByVal fechaValidez As String, ByVal codUsuario As Long, ByVal tipoFactura As Long, ByVal texto As String)
+        ImprimirTicket_NUEVO(impresora, codVenta, codSucursal, cobrador, canDecimales, codEmpresa, vuelto, "", puerto, nroTimbrado, fechaValidez, timbradoDetpc, fechaValidez, texto)
+    End Sub
+
     ''' <summary>The cash sale screen's electronic ticket: the same ticket, which prints the document's CDC.</summary>
     Public Sub ImprimirBoletaVentaElectronica(ByVal impresora As String, ByVal codVenta As Long, ByVal codSucursal As Long, ByVal canDecimales As Integer,
                                               ByVal codEmpresa As Long, ByVal texto As String)

@@ -128,7 +128,12 @@ Partial Module Pantallas
 
     ''' <summary>The products' grid of a production order (table dtProductos): the columns given as (column, header, width).</summary>
     Public Sub EstiloProductos(ByVal grilla As DataGrid, ByVal ParamArray columnas()() As Object)
-        Dim estilo As New DataGridTableStyle With {.MappingName = "dtProductos", .AlternatingBackColor = Color.LightGray, .AllowSorting = False,
+        EstiloGrilla(grilla, "dtProductos", columnas)
+    End Sub
+
+    ''' <summary>A read-only grid's style for the table given: the columns as (column, header, width), lines alternately grey.</summary>
+    Public Sub EstiloGrilla(ByVal grilla As DataGrid, ByVal tabla As String, ByVal ParamArray columnas()() As Object)
+        Dim estilo As New DataGridTableStyle With {.MappingName = tabla, .AlternatingBackColor = Color.LightGray, .AllowSorting = False,
                                                    .ReadOnly = True, .SelectionBackColor = Color.PaleGreen}
         For Each columna In columnas
             Dim col As New DataGridTextBoxColumn With {.MappingName = CStr(columna(0)), .HeaderText = CStr(columna(1)), .Width = CInt(columna(2))}

@@ -16,5 +16,15 @@ Partial Module Pantallas
         Return detVentas
     End Function
 
+    ''' <summary>
+    ''' Binds the form's controls to the first row of datos' table "Table": each (control's name, property,
+    ''' column) triple, as the copies' AsignarDataBindsBuscar bind a record before their bindings are cleared.
+    ''' </summary>
+    Public Sub Enlazar(ByVal pantalla As Form, ByVal datos As DataSet, ByVal ParamArray enlaces() As String)
+        For i As Integer = 0 To enlaces.Length - 3 Step 3
+            pantalla.Controls.Find(enlaces(i), True)(0).DataBindings.Add(New Binding(enlaces(i + 1), datos, "Table." & enlaces(i + 2)))
+        Next
+    End Sub
+
 End Module
 End Namespace

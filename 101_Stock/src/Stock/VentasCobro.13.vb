@@ -263,7 +263,7 @@ Partial Public Class VentasCobro
 
         ' CLng throws on a non-numeric sale number, unlike the Val calls used elsewhere in this
         ' form.
-        Reporte1.SetDataSource(Informe.impFacturaNuevoFormatoContinuo_NUEVO_2(Ruta, EmpCodigo, SucCodigo, CLng(TextBox1.Text), canDecimales, cantidadLineas))
+        Reporte1.SetDataSource(Informe.impFacturaNuevoFormatoContinuo_NUEVO(Ruta, EmpCodigo, SucCodigo, CLng(TextBox1.Text), canDecimales, cantidadLineas))
 
         ' The printer must be chosen before PrintToPrinter is called.
         Reporte1.PrintOptions.PrinterName = nomImpresora

@@ -231,11 +231,11 @@ Partial Public Class VentasCobro
         mensaje.ShowDialog()
         If mensaje.DialogResult = Windows.Forms.DialogResult.Yes Then
             If Not sentdetpc.ModificarDescuento(EmpCodigo, TextBox4.Tag, TextBox1.Text, TextBox5.Tag, 0, 0, UsuCodigo) Then
-                Mensaje("Ha ocurrido un error al tratar de modificar")
+                Principal.Mensaje("Ha ocurrido un error al tratar de modificar")
             End If
             If autorizavenci = 1 Or autorizalimi = 1 Then
                 If Not sentautorizacion.Limpiar(IpMaquina, EmpCodigo, txtNumSucursal.Tag, UsuCodigo) Then
-                    Mensaje("Ha ocurrido un error al tratar de modificar")
+                    Principal.Mensaje("Ha ocurrido un error al tratar de modificar")
                 End If
             End If
             detVentas.Clear()
@@ -275,13 +275,13 @@ Partial Public Class VentasCobro
                 mensaje.ShowDialog()
                 If mensaje.DialogResult = Windows.Forms.DialogResult.Yes Then
                     If sentVentas.eliminar(Val(TextBox1.Text), txtNumSucursal.Tag, detVentas, detCobranza, UsuCodigo, EmpCodigo, TextBox4.Text, CLng(TextBox3.Tag), CLng(TextBox6.Tag), CLng(TextBox2.Tag), TxtMoneda12.TxtMonedaBase, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, estadobo, TextBox5.Text) Then
-                        Mensaje("Registro eliminado correctamente")
+                        Principal.Mensaje("Registro eliminado correctamente")
                         limpiar()
                         CargarDatos = True
                         VerificarDatos()
                         limpiarDetalle()
                     Else
-                        Mensaje("El registro no se ha eliminado")
+                        Principal.Mensaje("El registro no se ha eliminado")
                     End If
                 End If
                 mensaje.Dispose()
