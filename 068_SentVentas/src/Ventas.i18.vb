@@ -84,14 +84,7 @@ Partial Public Class Ventas
     ''' <summary>A print of the sale's invoice recorded (enabled for another print until Deshabilitar_Reimpresion): -1 when recorded.</summary>
     Public Function Insertar_reimpresion_venta(ByVal codVenta As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Integer,
                                                ByVal codComprobante As Integer, ByVal numero As String) As Long
-        Try
-            Escribir("INSERT INTO VENTASREIMPRESION (CODVENTA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMERO, HABILITADA, FECGRA) " &
-                     "VALUES (@VENTA, @USUARIO, @EMPRESA, @SUCURSAL, @COMPROBANTE, @NUMERO, 1, GETDATE())", "@VENTA", codVenta, "@USUARIO", codUsuario,
-                     "@EMPRESA", codEmpresa, "@SUCURSAL", codSucursal, "@COMPROBANTE", codComprobante, "@NUMERO", numero)
-            Return -1
-        Catch ex As Exception
-            Return 0
-        End Try
+        Return Registrar("VENTASREIMPRESION", codVenta, codUsuario, codEmpresa, codSucursal, codComprobante, numero)
     End Function
 
     ''' <summary>The sale's printed invoice no longer enabled for another print, by the user who printed it.</summary>

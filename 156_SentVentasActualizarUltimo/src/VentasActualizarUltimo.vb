@@ -1557,44 +1557,9 @@ Public Class VentasActualizarUltimo
     End Function
 
 
-    ''' <summary>
-    ''' Despite the suffix, this runs on the main database (ser). It returns sales of the voucher
-    ''' type, branch and date range that have CODVENTAANTERIOR set and already have a VENTASDE row.
-    ''' </summary>
+    ''' <summary>SentVentas.Ventas.DsRecorrerFacturasCobradas_CNN2, which the range printing screens call: on the main database (ser).</summary>
     Public Function DsRecorrerFacturasCobradas_CNN2(ByVal codcomprobante As Long, ByVal fechainicio As String, ByVal fechafin As String, ByVal codsucursal As Long, ByVal numventa1 As String, ByVal numventa2 As String) As SqlClient.SqlDataReader
-
-        Dim cms As New SqlClient.SqlCommand
-        sql = ""
-        sql = "SELECT ISNULL(V.CODVENTA,0) AS CODVENTA , ISNULL(TC.ELECTRONICO,0) AS ELECTRONICO " & _
-        "FROM VENTAS V LEFT JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE" & vbCrLf & _
-        " LEFT JOIN VENTASDE VD ON VD.CODVENTA = V.CODVENTA " & vbCrLf & _
-        " WHERE V.CODSUCURSAL = " & codsucursal & " AND V.CODCOMPROBANTE = " & codcomprobante & " AND " & _
-        "V.FECHAVENTA >= @fechainicio AND V.FECHAVENTA <= @fechafin " & _
-        " AND V.CODVENTAANTERIOR IS NOT NULL AND " & vbCrLf & _
-        " EXISTS (SELECT 1 FROM VENTASDE WHERE CODVENTA = V.CODVENTA /*AND CDC IS NOT NULL*/) "
-        cms.Parameters.Add("@fechainicio", SqlDbType.VarChar).Value = If(fechainicio, "")
-        cms.Parameters.Add("@fechafin", SqlDbType.VarChar).Value = If(fechafin, "")
-        ' The number range is added only when numventa1 is not empty. A Nothing numventa2 is sent
-        ' as ''.
-        If numventa1 <> "" Then
-            sql = sql & " AND V.NUMVENTA >= @numventa1 AND V.NUMVENTA <= @numventa2"
-            cms.Parameters.Add("@numventa1", SqlDbType.VarChar).Value = numventa1
-            cms.Parameters.Add("@numventa2", SqlDbType.VarChar).Value = If(numventa2, "")
-        End If
-
-        Try
-            Dim drt As SqlClient.SqlDataReader
-            cnn = New SqlClient.SqlConnection
-            cnn = ser.Abrir()
-            cms.Connection = cnn
-            cms.CommandText = sql
-            drt = cms.ExecuteReader
-            Return drt
-        Catch ex As Exception
-            MsgBox(ex.ToString)
-        Finally
-
-        End Try
+        Return sentventas.DsRecorrerFacturasCobradas_CNN2(codcomprobante, fechainicio, fechafin, codsucursal, numventa1, numventa2)
     End Function
 
 End Class

@@ -577,7 +577,7 @@ Partial Public Class RangoComprobante
         End Try
         str = str & "\DsBalance.xsd"
         Dim cryrpt As New VerInformes
-        Dim rpt0 As New impNotaDebito2
+        Dim rpt0 As New impNotaDebito3
 
     End Sub
 #End Region

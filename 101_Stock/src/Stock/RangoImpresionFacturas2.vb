@@ -136,19 +136,19 @@ Partial Public Class RangoImpresionFacturas2
 
         For Each Ctrl In elControl.Controls
             If Ctrl.GetType.Name = "TextBox" Or Ctrl.GetType.Name = "RadioButton" Or Ctrl.GetType.Name = "TxtConta" Or Ctrl.GetType.Name = "ComboBox" Then
-                Ctrl.Font = New Font("Microsoft Sans Serif", TAMANO1, FontStyle.Regular, GraphicsUnit.Point, 0)
+                Ctrl.Font = New Font("Microsoft Sans Serif", TAMANO1, System.Drawing.FontStyle.Regular, GraphicsUnit.Point, 0)
                 Ctrl.ForeColor = System.Drawing.Color.FromArgb(Func.ColorRed(Principal.CONCOLOR1), Func.ColorGreen(Principal.CONCOLOR1), Func.ColorBlue(Principal.CONCOLOR1))
             End If
             If Ctrl.GetType.Name = "Label" Or Ctrl.GetType.Name = "GroupBox" Then
-                Ctrl.Font = New Font("Microsoft Sans Serif", TAMANO2, FontStyle.Regular, GraphicsUnit.Point, 0)
+                Ctrl.Font = New Font("Microsoft Sans Serif", TAMANO2, System.Drawing.FontStyle.Regular, GraphicsUnit.Point, 0)
                 Ctrl.ForeColor = System.Drawing.Color.FromArgb(Func.ColorRed(Principal.CONCOLOR2), Func.ColorGreen(Principal.CONCOLOR2), Func.ColorBlue(Principal.CONCOLOR2))
             End If
             If Ctrl.GetType.Name = "CheckBox" Then
-                Ctrl.Font = New Font("Microsoft Sans Serif", TAMANO1, FontStyle.Regular, GraphicsUnit.Point, 0)
+                Ctrl.Font = New Font("Microsoft Sans Serif", TAMANO1, System.Drawing.FontStyle.Regular, GraphicsUnit.Point, 0)
                 Ctrl.ForeColor = System.Drawing.Color.FromArgb(Func.ColorRed(Principal.CONCOLOR4), Func.ColorGreen(Principal.CONCOLOR4), Func.ColorBlue(Principal.CONCOLOR4))
             End If
             If Ctrl.GetType.Name = "Button" Then
-                Ctrl.Font = New Font("Microsoft Sans Serif", TAMANO3, FontStyle.Regular, GraphicsUnit.Point, 0)
+                Ctrl.Font = New Font("Microsoft Sans Serif", TAMANO3, System.Drawing.FontStyle.Regular, GraphicsUnit.Point, 0)
                 Ctrl.ForeColor = System.Drawing.Color.FromArgb(Func.ColorRed(Principal.CONCOLOR3), Func.ColorGreen(Principal.CONCOLOR3), Func.ColorBlue(Principal.CONCOLOR3))
             End If
         Next
@@ -852,7 +852,7 @@ Partial Public Class RangoImpresionFacturas2
         Finally
         End Try
         AppPath = AppPath & "\DsBalance.xsd"
-        rpt = New NotaDeCreditoElec()
+        rpt = New Reportes.impNotaCreditoElectronica()
 
         If txtcantidad.Text.Trim = "" Or txtcantidad.Text.Trim = "0" Then
             canImpresiones = 1

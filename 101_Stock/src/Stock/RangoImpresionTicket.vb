@@ -12,7 +12,7 @@ Partial Public Class RangoImpresionTicket
     ''' <summary>
     ''' Loco supplies the invoice reader, while sentVentas writes the reprint records.
     ''' </summary>
-    Dim Loco As New Ventas
+    Dim Loco As New SentVentas.Ventas
 
 #Region "Variables"
     Dim Color1 As String
@@ -31,7 +31,7 @@ Partial Public Class RangoImpresionTicket
     ''' before each print.
     ''' </summary>
     Dim candecimales As Integer
-    Dim sentVentas As New Ventas
+    Dim sentVentas As New SentVentas.Ventas
 #End Region
 
 #Region "Formularios"
