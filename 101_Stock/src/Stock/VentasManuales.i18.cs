@@ -23,7 +23,7 @@ public partial class VentasManuales
     DataTable detSimcard = new DataTable("SimCard");
     DataTable detTpy = new DataTable("Tpy");
     DataTable dt = new DataTable();
-    DataTable dtCodigo;
+    DataTable dtCodigo = new DataTable("CODIGO");
     DataTable dtFormaCobro;
     DataTable dtCheque;
     DataTable dtTarjeta;
