@@ -11,6 +11,13 @@ Partial Public Class Ventas
                     "WHERE V.CODEMPRESA = @EMPRESA AND V.ESTADO <> 5 " & condicion & " ORDER BY V.CODVENTA", "@EMPRESA", codigo_empresa)
     End Function
 
+    ''' <summary>The product's prices in the company with what a price is chosen by (branch, list, currency, customer type), as the manual sale screen suggests one.</summary>
+    Public Function PreciosProducto(ByVal codProducto As Long, ByVal codEmpresa As Long) As DataTable
+        Return Leer("SELECT CODPRODUCTO, ISNULL(CODSUCURSAL, 0) AS CODSUCURSAL, ISNULL(CODLISTA, 0) AS CODLISTA, ISNULL(CODPRIORIDAD, 0) AS CODPRIORIDAD, CODMONEDA, " &
+                    "ISNULL(CODTIPOCLIENTE, 0) AS CODTIPOCLIENTE, ISNULL(PRECIOVENTA, 0) AS PRECIOVENTA FROM PRECIO WHERE CODPRODUCTO = @PRODUCTO AND CODEMPRESA = @EMPRESA",
+                    "@PRODUCTO", codProducto, "@EMPRESA", codEmpresa).Tables(0)
+    End Function
+
     ''' <summary>
     ''' Saves the manual sale through the full insertar (lines, stock, instalments and collection),
     ''' then the number written on it and its timbrado, the work order and the ACR transfer it

@@ -1359,7 +1359,7 @@ public partial class VentasManuales
     /// </summary>
     public decimal SugerirPrecio(long CodProducto, long CodSucursal, long CodPrioridad)
     {
-        detPrecio = sentVentas.Producto_Precio(CodProducto, Principal.EmpCodigo, 0).Tables[0];
+        detPrecio = sentVentas.PreciosProducto(CodProducto, Principal.EmpCodigo);
         for (int paso = 1; paso <= 9; paso++)
         {
             RetornarPrioridad = 0;
