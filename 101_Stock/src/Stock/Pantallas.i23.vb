@@ -128,16 +128,7 @@ Partial Module Pantallas
 
     ''' <summary>The products' grid of a production order (table dtProductos): the columns given as (column, header, width).</summary>
     Public Sub EstiloProductos(ByVal grilla As DataGrid, ByVal ParamArray columnas()() As Object)
-        Dim estilo As New DataGridTableStyle With {.MappingName = "dtProductos", .AlternatingBackColor = Color.LightGray, .AllowSorting = False,
-                                                   .ReadOnly = True, .SelectionBackColor = Color.PaleGreen}
-        For Each columna In columnas
-            Dim col As New DataGridTextBoxColumn With {.MappingName = CStr(columna(0)), .HeaderText = CStr(columna(1)), .Width = CInt(columna(2))}
-            If {"CANTIDAD", "COSTO", "TOTAL"}.Contains(col.MappingName) Then col.Alignment = HorizontalAlignment.Right
-            estilo.GridColumnStyles.Add(col)
-        Next
-        grilla.ReadOnly = True
-        grilla.TableStyles.Clear()
-        grilla.TableStyles.Add(estilo)
+        EstiloGrilla(grilla, "dtProductos", {"CANTIDAD", "COSTO", "TOTAL"}, columnas)
     End Sub
 
     ''' <summary>Selects the raw materials of a production order that no branch supplies yet (branch 0), so that one is given.</summary>

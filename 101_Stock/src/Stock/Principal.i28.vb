@@ -17,5 +17,8 @@ Partial Module Principal
         End Get
     End Property
 
+    ''' <summary>The number of the seller of the table being invoiced (its estimate's seller), which MesaFactura sets before it opens the quote-sale screen.</summary>
+    Public numvendedormesa As String = ""
+
 End Module
 End Namespace

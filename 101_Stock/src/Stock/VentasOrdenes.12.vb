@@ -404,47 +404,7 @@ Partial Public Class VentasOrdenes
     ''' as the merge code does. Lin is the one-based line number.
     ''' </summary>
     Private Sub MakeTable()
-        detVentas = New DataTable("detVentas")
-
-        Dim clin As New DataColumn("Lin", GetType(System.Int64))
-        Dim ccodproducto As New DataColumn("CodProducto", GetType(System.String))
-        ' Column lookup falls back to ignoring case, so "CODIGOBARRA" in the merge code finds this
-        ' column.
-        Dim ccodigobarra As New DataColumn("CodigoBarra", GetType(System.String))
-        Dim cdescripcion As New DataColumn("Descripcion", GetType(System.String))
-        Dim ccodmonedaproducto As New DataColumn("CodMonedaProducto", GetType(System.String))
-        Dim ccantidad As New DataColumn("Cantidad", GetType(System.String))
-        Dim cprecioventabruto As New DataColumn("Precioventabruto", GetType(System.String))
-        Dim cprecioventaneto As New DataColumn("Precioventaneto", GetType(System.String))
-        Dim cprecioventalista As New DataColumn("Precioventalista", GetType(System.String))
-        Dim cpreciopromedio As New DataColumn("Costopromedio", GetType(System.String))
-        Dim cultimocosto As New DataColumn("UltimoCosto", GetType(System.String))
-        Dim cporciva As New DataColumn("PorIva", GetType(System.String))
-        Dim cporcdesc As New DataColumn("PorDesc", GetType(System.String))
-        Dim cPorcencomi As New DataColumn("Porcencomi", GetType(System.String))
-        Dim cDescuento As New DataColumn("Descuento", GetType(System.String))
-        Dim cExenta As New DataColumn("Exenta", GetType(System.String))
-        Dim cGravada As New DataColumn("Gravada", GetType(System.String))
-        Dim cIva As New DataColumn("Iva", GetType(System.String))
-
-        detVentas.Columns.Add(clin)
-        detVentas.Columns.Add(ccodproducto)
-        detVentas.Columns.Add(ccodigobarra)
-        detVentas.Columns.Add(cdescripcion)
-        detVentas.Columns.Add(ccodmonedaproducto)
-        detVentas.Columns.Add(ccantidad)
-        detVentas.Columns.Add(cprecioventabruto)
-        detVentas.Columns.Add(cprecioventaneto)
-        detVentas.Columns.Add(cprecioventalista)
-        detVentas.Columns.Add(cpreciopromedio)
-        detVentas.Columns.Add(cultimocosto)
-        detVentas.Columns.Add(cporciva)
-        detVentas.Columns.Add(cporcdesc)
-        detVentas.Columns.Add(cPorcencomi)
-        detVentas.Columns.Add(cDescuento)
-        detVentas.Columns.Add(cExenta)
-        detVentas.Columns.Add(cGravada)
-        detVentas.Columns.Add(cIva)
+        detVentas = LineasVentaOrden()
     End Sub
 
 

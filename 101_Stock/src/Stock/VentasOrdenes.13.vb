@@ -179,79 +179,7 @@ Partial Public Class VentasOrdenes
     End Sub
 
     Private Sub MakeDataStyle()
-        Dim objDataTablestyle As DataGridTableStyle
-        Dim objDataColumntextcolumn As DataGridTextBoxColumn
-
-        ' Creamos el nuevo DataGridTableStyle
-        objDataTablestyle = New DataGridTableStyle
-        ' The style applies only if this matches the DataTable's name.
-        objDataTablestyle.MappingName = "detVentas"
-        objDataTablestyle.AlternatingBackColor = Color.LightGray
-        ' Grid rows map to detVentas rows by position (Linea - 1). Sorting would change the
-        ' display order, and a clicked row would then address the wrong table row.
-        objDataTablestyle.AllowSorting = False
-        ' Columna 0
-        objDataColumntextcolumn = New DataGridTextBoxColumn
-        objDataColumntextcolumn.MappingName = "Lin"
-        objDataColumntextcolumn.HeaderText = "N°"
-        objDataColumntextcolumn.Width = 50
-        objDataTablestyle.GridColumnStyles.Add(objDataColumntextcolumn)
-
-        ' Columna 1
-        objDataColumntextcolumn = New DataGridTextBoxColumn
-        objDataColumntextcolumn.MappingName = "CodigoBarra"
-        objDataColumntextcolumn.HeaderText = "Producto"
-        objDataColumntextcolumn.Width = 150
-        objDataTablestyle.GridColumnStyles.Add(objDataColumntextcolumn)
-
-        ' Columna 2
-        objDataColumntextcolumn = New DataGridTextBoxColumn
-        objDataColumntextcolumn.MappingName = "Descripcion"
-        objDataColumntextcolumn.HeaderText = ""
-        ' The other columns take 50 + 150 + 4 x 100 = 600 pixels, and this one gets the rest of
-        ' the form width. It is computed once per call, so later resizes do not adjust it.
-        objDataColumntextcolumn.Width = Me.Width - 720
-        objDataTablestyle.GridColumnStyles.Add(objDataColumntextcolumn)
-
-        ' Columna 3
-        objDataColumntextcolumn = New DataGridTextBoxColumn
-        objDataColumntextcolumn.MappingName = "Cantidad"
-        objDataColumntextcolumn.HeaderText = "Cantidad"
-        objDataColumntextcolumn.Width = 100
-        objDataColumntextcolumn.Alignment = HorizontalAlignment.Right
-        objDataTablestyle.GridColumnStyles.Add(objDataColumntextcolumn)
-
-        ' Columna 4
-        objDataColumntextcolumn = New DataGridTextBoxColumn
-        objDataColumntextcolumn.MappingName = "Precioventabruto"
-        objDataColumntextcolumn.HeaderText = "Precio"
-        objDataColumntextcolumn.Width = 100
-        objDataColumntextcolumn.Alignment = HorizontalAlignment.Right
-        objDataTablestyle.GridColumnStyles.Add(objDataColumntextcolumn)
-
-        ' Columna 5
-        objDataColumntextcolumn = New DataGridTextBoxColumn
-        objDataColumntextcolumn.MappingName = "Exenta"
-        objDataColumntextcolumn.HeaderText = "Exenta"
-        objDataColumntextcolumn.Width = 100
-        objDataColumntextcolumn.Alignment = HorizontalAlignment.Right
-        objDataTablestyle.GridColumnStyles.Add(objDataColumntextcolumn)
-
-        ' Columna 6
-        objDataColumntextcolumn = New DataGridTextBoxColumn
-        objDataColumntextcolumn.MappingName = "Gravada"
-        objDataColumntextcolumn.HeaderText = "Gravada"
-        objDataColumntextcolumn.Width = 100
-        objDataColumntextcolumn.Alignment = HorizontalAlignment.Right
-        objDataTablestyle.GridColumnStyles.Add(objDataColumntextcolumn)
-
-
-        objDataTablestyle.SelectionBackColor = Color.PaleGreen
-
-        dgDetalle.ReadOnly = True
-
-        dgDetalle.TableStyles.Clear()
-        dgDetalle.TableStyles.Add(objDataTablestyle)
+        EstiloLineasVentaOrden(dgDetalle, Me.Width)
     End Sub
     Sub agregarNuevoDetalle()
         limpiarDetalle()
@@ -464,99 +392,16 @@ Partial Public Class VentasOrdenes
 
 
     Private Sub GeneraCuotas()
-
-        Dim importe As Decimal
-        Dim primerVenc As Date
-        Dim importeCuota As Decimal
-        Dim x As Integer
-        Dim importeCuotaAcum As Decimal
-
         Limpiardetallepago()
-
-        primerVenc = CDate(TextBox22.Text)
-        ' Zero and one both give a single instalment for the whole total, numbered with the
-        ' control's value, so it can be numbered 0.
-        If NumericUpDown1.Value = 0 Or NumericUpDown1.Value = 1 Then
-            importeCuota = CDec(TxtMoneda12.Text)
-            Me.TxtMoneda16.Text = NumericUpDown1.Value
-            TxtMoneda13.TextoSQL(importeCuota)
-            Me.TextBox25.Text = primerVenc
-            MakeDataSetCobranza()
-            LimpiaFormaPago()
-        Else
-
-            importe = CDec(TxtMoneda12.Text)
-            ' Each instalment is rounded to canDecimales, the decimal count used for every amount
-            ' on this form.
-            importeCuota = Math.Round(CDec(importe / NumericUpDown1.Value), canDecimales)
-
-            For x = 1 To NumericUpDown1.Value
-                Me.TxtMoneda16.Text = x
-                TxtMoneda13.TextoSQL(importeCuota)
-                Me.TextBox25.Text = primerVenc
-                ' Due dates start at TextBox22 and are spaced frecuencia days apart. The first
-                ' instalment takes the unshifted date because the shift happens after it is
-                ' written.
-                primerVenc = primerVenc.AddDays(frecuencia)
-                importeCuotaAcum = importeCuotaAcum + importeCuota
-
-                MakeDataSetCobranza()
-                LimpiaFormaPago()
-
-
-            Next
-
-        End If
-
-
-        ' importeCuotaAcum is only summed in the multi-instalment branch, so a single instalment
-        ' never gets this adjustment.
-        If importeCuotaAcum > 0 Then
-            If importeCuotaAcum > CDec(TxtMoneda12.Text) Then
-                ' This assumes the generated instalments are the only rows in detCobranza, so row
-                ' NumericUpDown1.Value - 1 is the last one. Each instalment is rounded, so their
-                ' sum can miss the total. An excess is taken off the last instalment: 200 / 3 at 2
-                ' decimals gives 66.67 x 3 = 200.01, so the last becomes 66.66.
-                importe = CDec(detCobranza.Rows(NumericUpDown1.Value - 1)("Importe"))
-                TxtMoneda13.TextoSQL(importe - (importeCuotaAcum - CDec(TxtMoneda12.Text)))
-                detCobranza.Rows(NumericUpDown1.Value - 1)("Importe") = TxtMoneda13.Text
-            Else
-                ' A shortfall is added to the first instalment: 100 / 3 at 2 decimals gives 33.33
-                ' x 3 = 99.99, so the first becomes 33.34. An exact sum also lands here and adds
-                ' 0.
-                importe = CDec(detCobranza.Rows(0)("Importe"))
-                TxtMoneda13.TextoSQL(importe + (CDec(TxtMoneda12.Text) - importeCuotaAcum))
-                detCobranza.Rows(0)("Importe") = TxtMoneda13.Text
-            End If
-
-        End If
-
-
+        GenerarCuotasVenta(detCobranza, CDec(TxtMoneda12.Text), NumericUpDown1.Value, CDate(TextBox22.Text), frecuencia, canDecimales)
         MakeDataStyleCobranza()
-
         Me.DgCuotas.DataSource = detCobranza
         MakeTotalesCobranza()
         LimpiaFormaPago()
-
     End Sub
 
     Private Sub MakeTableFpago()
-        detCobranza = New DataTable("detCobranza")
-
-        ' Vencimiento and Importe are strings, so amounts are read back with CDec. Columns are
-        ' added as Lin, Cuota, Importe, Vencimiento, which differs from the declaration order.
-        Dim oColLin As New DataColumn("Lin", GetType(System.Int64))
-        Dim oColCuotaNro As New DataColumn("Cuota", GetType(System.Int64))
-        Dim oColVencimiento As New DataColumn("Vencimiento", GetType(System.String))
-        Dim oColImporte As New DataColumn("Importe", GetType(System.String))
-
-
-        detCobranza.Columns.Add(oColLin)
-        detCobranza.Columns.Add(oColCuotaNro)
-        detCobranza.Columns.Add(oColImporte)
-        detCobranza.Columns.Add(oColVencimiento)
-
-
+        detCobranza = CuotasVenta()
     End Sub
 
     Private Sub MakeDataSetCobranza()

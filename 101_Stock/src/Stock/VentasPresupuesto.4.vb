@@ -270,7 +270,7 @@ Partial Public Class VentasPresupuesto
     Private Sub IvaPredeterminado()
         Try
             Dim ds As New DataSet
-            Dim dt As New DataTable
+            Dim dt As New DataSet
             Dim codIva As Long
             Call TextBox12.DataBindings.Clear()
             TxtMoneda22.DataBindings.Clear()
@@ -279,7 +279,7 @@ Partial Public Class VentasPresupuesto
             Call TextBox12.DataBindings.Add(New Binding("Text", ds, "Table.CODIVA"))
             ' Val turns an empty code into 0, which is the value passed when no default VAT row
             ' exists.
-            dt = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text), Principal.EmpCodigo)
+            dt = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), Principal.EmpCodigo)
             Call TxtMoneda22.DataBindings.Add(New Binding("Text", dt, "Table.PORCENTAJEIVA"))
             Call TxtMoneda23.DataBindings.Add(New Binding("Text", dt, "Table.COHEFICIENTE"))
             Call TxtMoneda22.DataBindings.Clear()
@@ -303,7 +303,7 @@ Partial Public Class VentasPresupuesto
         Try
 
             Dim dt As New DataTable
-            dt = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", Principal.EmpCodigo)
+            dt = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", Principal.EmpCodigo).Tables(0)
             ' Rows(0) throws when no priority rows exist. Tag then keeps whatever value it held
             ' before.
             TextBox14.Tag = dt.Rows(0).Item("CODPRIORIDAD")

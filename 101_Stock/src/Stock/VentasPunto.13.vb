@@ -9,67 +9,9 @@ Partial Public Class VentasPunto
 
     Private Sub MostrarDataGridCaja()
         Try
-            ' All four grids are unbound first so only the grid of the selected tab shows data.
-            dgFormaCobro.DataSource = Nothing
-            dgCheque.DataSource = Nothing
-            dgTarjeta.DataSource = Nothing
-            dgNotaCredito.DataSource = Nothing
-            Select Case TabControl1.SelectedIndex
-                Case 0
-                    ' Selecting the last row is skipped for an empty table, where RowNumber would
-                    ' be -1; the grid stays unbound with its styles cleared.
-                    If dtFormaCobro.Rows.Count <> 0 Then
-                        dgFormaCobro.DataSource = dtFormaCobro
-                        Dim c As DataGridCell
-                        c.ColumnNumber = 0
-                        c.RowNumber = dtFormaCobro.Rows.Count - 1
-                        dgFormaCobro.CurrentCell = c
-                    Else
-                        dgFormaCobro.TableStyles.Clear()
-                        dgFormaCobro.DataSource = Nothing
-                    End If
-                    TextBox23.Focus()
-                Case 1
-                    If dtCheque.Rows.Count <> 0 Then
-                        dgCheque.DataSource = dtCheque
-                        Dim c As DataGridCell
-                        c.ColumnNumber = 0
-                        c.RowNumber = dtCheque.Rows.Count - 1
-                        dgCheque.CurrentCell = c
-                    Else
-                        dgCheque.TableStyles.Clear()
-                        dgCheque.DataSource = Nothing
-                    End If
-
-                Case 2
-                    If dtTarjeta.Rows.Count <> 0 Then
-                        dgTarjeta.DataSource = dtTarjeta
-                        Dim c As DataGridCell
-                        c.ColumnNumber = 0
-                        c.RowNumber = dtTarjeta.Rows.Count - 1
-                        dgTarjeta.CurrentCell = c
-                    Else
-                        dgTarjeta.TableStyles.Clear()
-                        dgTarjeta.DataSource = Nothing
-                    End If
-
-                Case 3
-                    If dtNotaCredito.Rows.Count <> 0 Then
-                        dgNotaCredito.DataSource = dtNotaCredito
-                        Dim c As DataGridCell
-                        c.ColumnNumber = 0
-                        c.RowNumber = dtNotaCredito.Rows.Count - 1
-                        dgNotaCredito.CurrentCell = c
-                    Else
-                        dgNotaCredito.TableStyles.Clear()
-                        dgNotaCredito.DataSource = Nothing
-                    End If
-
-
-            End Select
-
+            MostrarCobros(TabControl1.SelectedIndex, {dgFormaCobro, dgCheque, dgTarjeta, dgNotaCredito}, {dtFormaCobro, dtCheque, dtTarjeta, dtNotaCredito})
+            If TabControl1.SelectedIndex = 0 Then TextBox23.Focus()
         Catch ex As Exception
-
         End Try
     End Sub
 
@@ -131,31 +73,7 @@ Partial Public Class VentasPunto
     ''' Linea is the primary key and is also the value that links each cheque to its payment line.
     ''' </summary>
     Private Sub MakeTableFormaCobro()
-        'En esta funcion se crea el Esquema de la tabla dtFormaCobro(Detalle)
-        dtFormaCobro = New DataTable("dtFormaCobro")
-        dtFormaCobro.Clear()
-        Dim pk(1) As DataColumn
-
-        Dim Linea As New DataColumn("Linea", GetType(Integer))
-        Dim CodForCobro As New DataColumn("CodForCobro", GetType(Integer))
-        Dim FormaCobro As New DataColumn("FormaCobro", GetType(String))
-        Dim CodMoneda As New DataColumn("CodMoneda", GetType(Integer))
-        Dim Moneda As New DataColumn("Moneda", GetType(String))
-        Dim Cotizacion1 As New DataColumn("Cotizacion1", GetType(String))
-        Dim Cotizacion2 As New DataColumn("Cotizacion2", GetType(String))
-        Dim ImporteFormaCobro As New DataColumn("ImporteFormaCobro", GetType(String))
-
-        dtFormaCobro.Columns.Add(Linea)
-        pk(0) = Linea
-        dtFormaCobro.PrimaryKey = pk
-        dtFormaCobro.Columns.Add(CodForCobro)
-        dtFormaCobro.Columns.Add(FormaCobro)
-        dtFormaCobro.Columns.Add(CodMoneda)
-        dtFormaCobro.Columns.Add(Moneda)
-        dtFormaCobro.Columns.Add(Cotizacion1)
-        dtFormaCobro.Columns.Add(Cotizacion2)
-        dtFormaCobro.Columns.Add(ImporteFormaCobro)
-
+        dtFormaCobro = FormasCobroVentaPunto()
     End Sub
 
     Private Sub MakeDatasetFormaCobro()
@@ -420,28 +338,7 @@ Partial Public Class VentasPunto
     End Sub
 
     Private Sub MakeTableCheque()
-        'En esta funcion se crea el Esquema de la tabla dtCheque(Detalle Planes)
-        dtCheque = New DataTable("dtCheque")
-        dtCheque.Clear()
-        Dim pk(1) As DataColumn
-
-        Dim Linea As New DataColumn("Linea", GetType(Integer))
-        Dim CodBanco As New DataColumn("CodBanco", GetType(Integer))
-        Dim Banco As New DataColumn("Banco", GetType(String))
-        Dim Numero As New DataColumn("Numero", GetType(String))
-        Dim CodEstado As New DataColumn("CodEstado", GetType(Integer))
-        Dim Librador As New DataColumn("Librador", GetType(String))
-        Dim Vencimiento As New DataColumn("Vencimiento", GetType(String))
-        dtCheque.Columns.Add(Linea)
-        pk(0) = Linea
-        dtCheque.PrimaryKey = pk
-        dtCheque.Columns.Add(CodBanco)
-        dtCheque.Columns.Add(Banco)
-        dtCheque.Columns.Add(Numero)
-        dtCheque.Columns.Add(CodEstado)
-        dtCheque.Columns.Add(Librador)
-        dtCheque.Columns.Add(Vencimiento)
-
+        dtCheque = ChequesVentaPunto()
     End Sub
 
     Private Sub MakeDatasetCheque()

@@ -62,29 +62,7 @@ Partial Public Class VentasPunto
     'FUNCION PARA CREAR LA TABLA 
 
     Private Sub MakeTableTarjeta()
-
-        dtTarjeta = New DataTable("dtTarjeta")
-        dtTarjeta.Clear()
-
-        Dim PrimaryKeyColumns(1) As DataColumn
-        Dim Linea As New DataColumn("Linea", GetType(System.Int32))
-        Dim CodTarjeta As New DataColumn("CodTarjeta", GetType(System.Int32))
-        Dim TipoTarjeta As New DataColumn("TipoTarjeta", GetType(System.String))
-        Dim Numero As New DataColumn("Numero", GetType(System.String))
-        Dim Cuotas As New DataColumn("Cuotas", GetType(System.Int32))
-        Dim Vencimiento As New DataColumn("Vencimiento", GetType(System.String))
-
-        'ADD TO TABLE
-        dtTarjeta.Columns.Add(Linea)
-        'Make the ID column the primary key column.
-        PrimaryKeyColumns(0) = Linea
-        dtTarjeta.PrimaryKey = PrimaryKeyColumns
-        dtTarjeta.Columns.Add(CodTarjeta)
-        dtTarjeta.Columns.Add(TipoTarjeta)
-        dtTarjeta.Columns.Add(Numero)
-        dtTarjeta.Columns.Add(Cuotas)
-        dtTarjeta.Columns.Add(Vencimiento)
-
+        dtTarjeta = TarjetasVentaPunto()
     End Sub
 
     'FUNCION PARA INGRESAR EN LA TABLA
@@ -296,23 +274,7 @@ Partial Public Class VentasPunto
     'FUNCION PARA CREAR LA TABLA 
 
     Private Sub MakeTableNotaCredito()
-
-        dtNotaCredito = New DataTable("dtNotaCredito")
-        dtNotaCredito.Clear()
-
-        Dim PrimaryKeyColumns(1) As DataColumn
-        Dim Linea As New DataColumn("Linea", GetType(System.Int32))
-        Dim CodComprobante As New DataColumn("CodComprobante", GetType(System.Int32))
-        Dim numero As New DataColumn("Numero", GetType(System.String))
-
-        'ADD TO TABLE
-        dtNotaCredito.Columns.Add(Linea)
-        'Make the ID column the primary key column.
-        PrimaryKeyColumns(0) = Linea
-        dtNotaCredito.PrimaryKey = PrimaryKeyColumns
-        dtNotaCredito.Columns.Add(CodComprobante)
-        dtNotaCredito.Columns.Add(numero)
-
+        dtNotaCredito = NotasCreditoVentaPunto()
     End Sub
 
     'FUNCION PARA INGRESAR EN LA TABLA

@@ -273,20 +273,7 @@ Partial Public Class VentasSalon
 
     End Sub
     Private Sub MakeTableFpago()
-        detCobranza = New DataTable("detCobranza")
-        Dim Lin As New DataColumn("Lin", GetType(Long))
-        Dim Cuota As New DataColumn("Cuota", GetType(Long))
-        ' Importe and Vencimiento hold the text as formatted in the entry boxes. GeneraCuotas
-        ' reads Importe back with CDec, so the stored text must parse in the current culture.
-        Dim Vencimiento As New DataColumn("Vencimiento", GetType(String))
-        Dim Importe As New DataColumn("Importe", GetType(String))
-
-
-        detCobranza.Columns.Add(Lin)
-        detCobranza.Columns.Add(Cuota)
-        detCobranza.Columns.Add(Importe)
-        detCobranza.Columns.Add(Vencimiento)
-
+        detCobranza = CuotasVenta()
     End Sub
 
 
@@ -527,18 +514,7 @@ Partial Public Class VentasSalon
     End Sub
 
     Private Sub MakeTablePresupuestoVenta()
-        dtPresupuestoVenta = New DataTable("dtPresupuestoVenta")
-        Dim Lin As New DataColumn("Lin", GetType(Long))
-        Dim CodPresupuestoVenta As New DataColumn("CodPresupuestoVenta", GetType(Long))
-        Dim CodComprobante As New DataColumn("CodComprobante", GetType(Long))
-        Dim Comprobante As New DataColumn("Comprobante", GetType(String))
-        Dim Numero As New DataColumn("Numero", GetType(Long))
-        dtPresupuestoVenta.Columns.Add(Lin)
-        dtPresupuestoVenta.Columns.Add(CodPresupuestoVenta)
-        dtPresupuestoVenta.Columns.Add(CodComprobante)
-        dtPresupuestoVenta.Columns.Add(Comprobante)
-        dtPresupuestoVenta.Columns.Add(Numero)
-
+        dtPresupuestoVenta = PresupuestosVenta()
     End Sub
 
     Private Sub MakeDataSetPresupuestoVenta()
