@@ -345,7 +345,7 @@ Partial Public Class VentasMinoristasCaja
         Dim cantidad, peso, cantidadpesada As Decimal
         cantidad = TxtMoneda26.Text
         peso = TxtMoneda28.Text
-        cantidadpesada = Math.Round(cantidad * peso, CANDECIMALESCANTIDAD)
+        cantidadpesada = Math.Round(cantidad * peso, CInt(CANDECIMALESCANTIDAD))
         TxtMoneda30.TextoSQL(cantidadpesada)
     End Sub
 

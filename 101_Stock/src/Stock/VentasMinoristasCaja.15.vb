@@ -187,8 +187,8 @@ Partial Public Class VentasMinoristasCaja
     ''' </summary>
     Private Sub EliminarDetalle()
         If detVentas.Rows.Count > 0 Then
-            Texto = ""
-            Texto = "Eliminar detalle "
+            Principal.Texto = ""
+            Principal.Texto = "Eliminar detalle "
             AccesoSupervisor.ShowDialog()
 
             If AccesoSupervisor.Tag = False Then

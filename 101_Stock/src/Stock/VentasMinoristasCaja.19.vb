@@ -92,7 +92,7 @@ Partial Public Class VentasMinoristasCaja
                                 Dim xdoc As New Xml.XmlDocument
                                 xdoc.LoadXml(ascii)
                                 Dim URL_QR As String = RucConsulta.Necesito(xdoc)
-                                Dim codQR As Image = JalreNix.Funcion.getQR2(URL_QR)
+                                Dim codQR As Image = Principal.funcion.GenerarQRVectorial(URL_QR)
 
                                 Dim dvr As Integer = Principal.funcion.ExecuteScalar("SELECT COUNT(*) FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " + codSucursalPertenece.ToString + " AND [IP] = '" + Replace(Principal.IpMaquina, "'", "''") + "'")
 
@@ -151,7 +151,7 @@ Partial Public Class VentasMinoristasCaja
                                 Dim xdoc As New Xml.XmlDocument
                                 xdoc.LoadXml(ascii)
                                 Dim URL_QR As String = RucConsulta.Necesito(xdoc)
-                                Dim codQR As Image = JalreNix.Funcion.getQR2(URL_QR)
+                                Dim codQR As Image = Principal.funcion.GenerarQRVectorial(URL_QR)
 
                                 puerto = Principal.puertoTicket
                                 Dim dvr As Integer = Principal.funcion.ExecuteScalar("SELECT COUNT(*) FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " + codSucursalPertenece.ToString + " AND [IP] = '" + Replace(Principal.IpMaquina, "'", "''") + "'")

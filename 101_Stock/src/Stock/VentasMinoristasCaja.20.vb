@@ -88,7 +88,7 @@ Partial Public Class VentasMinoristasCaja
         CodTicket = 0
         Try
             If CheckBox3.Checked = True Then
-                Dim Fecha As Date = DateAdd(DateInterval.Day, -2, Fecha1.FechaCadena)
+                Dim Fecha As Date = DateAdd(DateInterval.Day, -2, CDate(Fecha1.FechaCadena))
                 MdBuscador.Buscar_Tabla(
                     "VENTASBALANZA VB",
                     "(SELECT DESPRODUCTO FROM PRODUCTOS WHERE CODIGOORIGINAL = VB.CODIGOPRODUCTO)",

@@ -78,7 +78,7 @@ Partial Public Class VentasMinoristasCaja
                     URL = sentFuncion.Descripcion_Tabla("FAC_URL2", "VENTASCONFIG", " CODEMPRESA = " & EmpCodigo & "---AVE MARIA", "", EmpCodigo)
                     RucConsulta = New JalreNix.RucConsulta(URL)
                     rucrequest = RucConsulta.ConsultarRuc(rucvalid, EmpCodigo)
-                    razonsocial = RucConsulta.RA(rucvalid, EmpCodigo)
+                    razonsocial = RucConsulta.ConsultarRazonSocial(rucvalid, EmpCodigo)
 
                     If rucrequest = True Then
                         para.Tag = 5
@@ -228,8 +228,8 @@ Partial Public Class VentasMinoristasCaja
         Dim supervisor As New AccesoSupervisor
         If cmdGrabar.Enabled Then
             If detVentas.Rows.Count > 0 Then
-                Texto = ""
-                Texto = "Cancelar Venta"
+                Principal.Texto = ""
+                Principal.Texto = "Cancelar Venta"
                 supervisor.ShowDialog()
                 If supervisor.Tag = False Then
                     e.Cancel = True

@@ -254,7 +254,7 @@ Partial Public Class VentasMinoristasCaja
     Private Sub IvaPredeterminado()
         Try
             Dim ds As New DataSet
-            Dim ivas As New DataTable
+            Dim ivas As New DataSet
             TextBox12.DataBindings.Clear()
             TxtMoneda22.DataBindings.Clear()
             TxtMoneda23.DataBindings.Clear()
@@ -263,7 +263,7 @@ Partial Public Class VentasMinoristasCaja
             TextBox12.DataBindings.Add(New Binding("Text", ds, "Table.CODIVA"))
 
             ' Val returns 0 when TextBox12 is empty.
-            ivas = sentIva.DsRecorrerDescripcion(Val(TextBox12.Text))
+            ivas = sentIva.DsRecorrerDescripcion2(Val(TextBox12.Text), EmpCodigo)
 
             TxtMoneda22.DataBindings.Add(New Binding("Text", ivas, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", ivas, "Table.COHEFICIENTE"))
@@ -287,7 +287,7 @@ Partial Public Class VentasMinoristasCaja
     Private Sub OrdenPrioridad()
         Try
             Dim dtPrioridad As New DataTable
-            dtPrioridad = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
+            dtPrioridad = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo).Tables(0)
             ' The first row returned is taken as the price priority. If there are no rows, the
             ' error is swallowed and the check below reports it.
             TextBox14.Tag = dtPrioridad.Rows(0)("CODPRIORIDAD")

@@ -207,7 +207,7 @@ Partial Public Class VentasMinoristasCaja
         ' keep their position.
         If CargarDatos Then
             dtCodigo.Rows.Clear()
-            dtCodigo = sentVentas.DsRecorrerCodigo(Principal.EmpCodigo, 1)
+            dtCodigo = sentVentas.DsRecorrerCodigo(Principal.EmpCodigo, 1).Tables(0)
             AsignarDataBinds()
             CargarDatos = False
         End If

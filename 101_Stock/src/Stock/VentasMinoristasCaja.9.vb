@@ -33,7 +33,7 @@ Partial Public Class VentasMinoristasCaja
                 Exit Sub
             End If
 
-            If Fecha1.FechaDate > CDate(funcion.Descripcion_Tabla("''), CONVERT(VARCHAR(10),GETDATE(),103) AS DESCRIPCION ---", , , , EmpCodigo)) Then
+            If Fecha1.FechaDate > CDate(funcion.Descripcion_Tabla("''), CONVERT(VARCHAR(10),GETDATE(),103) AS DESCRIPCION ---", "", "", "", EmpCodigo)) Then
                 If UsuNivel = 1 Then
                     MsgBox("La fecha ingresada es mayor a la fecha del servidor...", vbInformation, "Validación de Fecha")
                 Else
@@ -42,7 +42,7 @@ Partial Public Class VentasMinoristasCaja
                     Fecha1.Focus()
                     Exit Sub
                 End If
-            ElseIf Fecha1.FechaDate < CDate(funcion.Descripcion_Tabla("''), CONVERT(VARCHAR(10),GETDATE(),103) AS DESCRIPCION ---", , , , EmpCodigo)) Then
+            ElseIf Fecha1.FechaDate < CDate(funcion.Descripcion_Tabla("''), CONVERT(VARCHAR(10),GETDATE(),103) AS DESCRIPCION ---", "", "", "", EmpCodigo)) Then
                 If UsuNivel = 1 Then
                     MsgBox("La fecha ingresada es menor a la fecha del servidor...", vbInformation, "Validación de Fecha")
                 Else
@@ -52,11 +52,11 @@ Partial Public Class VentasMinoristasCaja
                     Exit Sub
                 End If
             End If
-            Dim fecha As String = CDate(funcion.Descripcion_Tabla("''), CONVERT(VARCHAR(10),GETDATE(),103) AS DESCRIPCION ---", , , , EmpCodigo))
+            Dim fecha As String = CDate(funcion.Descripcion_Tabla("''), CONVERT(VARCHAR(10),GETDATE(),103) AS DESCRIPCION ---", "", "", "", EmpCodigo))
             fecha = CDate(fecha).Year
             If CDate(Fecha1.Text).Year > fecha Then
                 MsgBox("El año ingresado es mayor al año del servidor...", vbInformation, "Validación de Fecha")
-                Fecha1.Text = CDate(funcion.Descripcion_Tabla("''), CONVERT(VARCHAR(10),GETDATE(),103) AS DESCRIPCION ---", , , , EmpCodigo))
+                Fecha1.Text = CDate(funcion.Descripcion_Tabla("''), CONVERT(VARCHAR(10),GETDATE(),103) AS DESCRIPCION ---", "", "", "", EmpCodigo))
                 Fecha1.Focus()
             Else
                 TextBox4_Validated(Nothing, Nothing)
@@ -81,7 +81,7 @@ Partial Public Class VentasMinoristasCaja
                         Exit Sub
                     Else
                         cmdGrabar.Visible = False
-                        If ValIdentificacion <> TipoIdentificacion.CIN Then
+                        If ValIdentificacion <> Tipo_Identificacion.CedulaParaguaya Then
                             Label57.Text = "CONSULTANDO ESTADO"
                         End If
                         If Not validated_forzado Then
@@ -169,10 +169,10 @@ Partial Public Class VentasMinoristasCaja
 
         If TextBox2.Tag <> CLIENTESGENERALES Then
             If Val(codClienteAso) = 0 Then
-                saldo = funcion.SaldoCliente_PRB(CodCliente, CodMoneda, Cotizacion, HastaFecha, EmpCodigo)
+                saldo = funcion.SaldoCliente(CodCliente, CodMoneda, Cotizacion, HastaFecha, EmpCodigo)
             Else
                 If Val(limCredIndp) <> 0 Then
-                    saldo = funcion.SaldoCliente_PRB(CodCliente, CodMoneda, Cotizacion, HastaFecha, EmpCodigo)
+                    saldo = funcion.SaldoCliente(CodCliente, CodMoneda, Cotizacion, HastaFecha, EmpCodigo)
                 Else
                     saldo = funcion.SaldoClienteAsociadoPRB_(CodCliente & " OR (CL.CODCLIENTEASOCIADO=" & codClienteAso & "AND ISNULL(CL.LIMCREDITOINDP,0) = 0 OR CL.CODCLIENTE = " & codClienteAso & ") ", CodMoneda, Cotizacion, HastaFecha, EmpCodigo)
 
