@@ -125,4 +125,19 @@ Partial Public Class Ventas
         linea("SEDECO") = Importe(linea("SEDECO")) + cambio
     End Sub
 
+    ''' <summary>The transfer's lines that a wholesale sale takes in: the product, its code and name, the quantity sent and its gross, its VAT rate.</summary>
+    Public Function RecorrerDetalleTransferencia(ByVal codTransferencia As Long) As DataTable
+        Return Leer("SELECT D.CODPRODUCTO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, D.CANTIDADTRANFERENCIA, " &
+                    "ISNULL(D.CANTIDADBRUTA, D.CANTIDADTRANFERENCIA) AS CANTIDADBRUTA, ISNULL(I.PORCENTAJEIVA, 0) AS PORCENTAJEIVA FROM TRANSFERENCIASDETALLE D " &
+                    "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO LEFT JOIN IVA I ON I.CODIVA = P.CODIVA WHERE D.CODTRANSFERENCIA = @TRANSFERENCIA ORDER BY D.LINEANUMERO",
+                    "@TRANSFERENCIA", codTransferencia).Tables(0)
+    End Function
+
+    ''' <summary>The containers that went with the transfer (TRANSFERENCIAENVASE), with their number, name and the weight they take.</summary>
+    Public Function DsRecorrerTransferenciaEnvase(ByVal codTransferencia As Long) As DataTable
+        Return Leer("SELECT T.CODPRODUCTO, T.CODENVASE, RTRIM(E.NUMENVASE) AS NUMENVASE, RTRIM(E.DESENVASE) AS DESENVASE, T.CANTIDAD, T.PESO, T.CANTIDAD * T.PESO AS SUBTOTAL, " &
+                    "T.LINEANUMERO, ISNULL(T.LOTE, '') AS LOTE FROM TRANSFERENCIAENVASE T INNER JOIN ENVASE E ON E.CODENVASE = T.CODENVASE " &
+                    "WHERE T.CODTRANSFERENCIA = @TRANSFERENCIA ORDER BY T.LINEANUMERO", "@TRANSFERENCIA", codTransferencia).Tables(0)
+    End Function
+
 End Class

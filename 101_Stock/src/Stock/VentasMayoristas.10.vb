@@ -20,12 +20,12 @@ Partial Public Class VentasMayoristas
 
         If TextBox2.Tag <> CLIENTESGENERALES Then
             If Val(codClienteAso) = 0 Then
-                saldo = funcion.SaldoCliente_PRB(CodCliente, CodMoneda, Cotizacion, HastaFecha, EmpCodigo)
+                saldo = funcion.SaldoCliente(CodCliente, CodMoneda, Cotizacion, HastaFecha, EmpCodigo)
             Else
                 If Val(AUXsino) = 0 Then
                     saldo = funcion.SaldoClienteAsociadoPRB_(CodCliente & " OR (CL.CODCLIENTEASOCIADO=" & codClienteAso & "AND ISNULL(CL.LIMCREDITOINDP,0) = 0 OR CL.CODCLIENTE = " & codClienteAso & ") ", CodMoneda, Cotizacion, HastaFecha, EmpCodigo)
                 Else
-                    saldo = funcion.SaldoCliente_PRB(CodCliente, CodMoneda, Cotizacion, HastaFecha, EmpCodigo)
+                    saldo = funcion.SaldoCliente(CodCliente, CodMoneda, Cotizacion, HastaFecha, EmpCodigo)
                 End If
             End If
         End If

@@ -90,7 +90,7 @@ Partial Public Class VentasMayoristas
                                 doc.LoadXml(xmlAsString)
                                 Dim resultado As String
                                 resultado = RucConsulta.Necesito(doc)
-                                Dim qr As Image = JalreNix.Funcion.getQR2(resultado)
+                                Dim qr As Image = funcion.GenerarQRVectorial(resultado)
                                 Dim usuario As String = funcion.Descripcion_Tabla("DESCOBRADOR", "COBRADOR", "NUMCOBRADOR", NumCobrador, EmpCodigo)
                                 puerto = puertoTicket
 
@@ -146,7 +146,7 @@ Partial Public Class VentasMayoristas
                                 doc.LoadXml(xmlAsString)
                                 Dim resultado As String
                                 resultado = RucConsulta.Necesito(doc)
-                                Dim qr As Image = JalreNix.Funcion.getQR2(resultado)
+                                Dim qr As Image = funcion.GenerarQRVectorial(resultado)
                                 Dim usuario As String = funcion.Descripcion_Tabla("DESCOBRADOR", "COBRADOR", "NUMCOBRADOR", NumCobrador, EmpCodigo)
                                 puerto = puertoTicket
 

@@ -230,7 +230,7 @@ Partial Public Class VentasMayoristas
 
     Private Sub IvaPredeterminado()
         Dim dtSet As New DataSet
-        Dim dtTable As New DataTable
+        Dim dtTable As New DataSet
 
         Try
 
@@ -243,7 +243,7 @@ Partial Public Class VentasMayoristas
             TextBox12.DataBindings.Add(New Binding("Text", dtSet, "Table.CODIVA"))
 
             ' Val turns non-numeric text into 0, so an empty VAT code is looked up as code 0.
-            dtTable = sentIva.DsRecorrerDescripcion(CType(Val(TextBox12.Text), Long))
+            dtTable = sentIva.DsRecorrerDescripcion2(CType(Val(TextBox12.Text), Long), EmpCodigo)
 
             TxtMoneda22.DataBindings.Add(New Binding("Text", dtTable, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", dtTable, "Table.COHEFICIENTE"))
@@ -270,7 +270,7 @@ Partial Public Class VentasMayoristas
         Try
 
             dt = New DataTable
-            dt = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
+            dt = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo).Tables(0)
 
             ' Only the first row is used, so the query's ordering decides the price priority. With
             ' no rows this throws, and the Tag keeps its earlier value.

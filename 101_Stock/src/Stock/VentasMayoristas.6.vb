@@ -195,7 +195,7 @@ Partial Public Class VentasMayoristas
         If CargarDatos Then
             dtCodigo.Rows.Clear()
             ' Passes the same 2 as the TIPOPRECIO filter in Buscar.
-            dtCodigo = sentVentas.DsRecorrerCodigo(Principal.EmpCodigo, 2)
+            dtCodigo = sentVentas.DsRecorrerCodigo(Principal.EmpCodigo, 2).Tables(0)
             AsignarDataBinds()
             CargarDatos = False
         End If
