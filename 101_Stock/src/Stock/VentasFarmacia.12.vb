@@ -162,7 +162,7 @@ Partial Public Class VentasFarmacia
         If Me.Tag = 1 Then
             nombre.SetDataSource(inf.impFacturaNuevoFormato(appPath, EmpCodigo, EmpDescripcion, txtNumSucursal.Tag, SucDescripcion, TextBox1.Text, canDecimales, cantidadLineas))
         Else
-            nombre.SetDataSource(inf.impFacturaNuevoFormatoContinuoFarmacia(appPath, EmpCodigo, EmpDescripcion, txtNumSucursal.Tag, SucDescripcion, TextBox1.Text, canDecimales, cantidadLineas))
+            nombre.SetDataSource(inf.impFacturaNuevoFormatoContinuo(appPath, EmpCodigo, EmpDescripcion, txtNumSucursal.Tag, SucDescripcion, TextBox1.Text, canDecimales, cantidadLineas))
         End If
 
         nombre.PrintOptions.PrinterName = nomImpresora

@@ -331,7 +331,7 @@ Partial Public Class VentasFarmacia
 
     Public Sub CargarCliente()
 
-        Dim Ven_CargarCliente As New ClienteMostrador
+        Dim Ven_CargarCliente As New ClienteMostrador2
         Dim MiClaseFun As New Funcion.Funcion
         'limpiamos las variables publicas
         Campo_clave_tablas = 0

@@ -305,7 +305,7 @@ Namespace Stock
                 ' This branch passes tipoimpresion 1, SucCodigo and a fixed 0 as the last
                 ' argument. The other branch passes tipoimpresion 0, txtNumSucursal.Tag and
                 ' banimpreso.
-                informe.ImprimirBoletaVentaFarmacia(TextBox6.Text, nomImpresora, Val(TextBox1.Text), SucCodigo, descolect, canDecimales, EmpCodigo, Label39.Text, vuelto, puerto, NroTimbrado, timbradopc, FechaValidez, Desdevalidez, UsuCodigo, tipoimpresion, "", 0)
+                informe.ImprimirBoletaVenta(TextBox6.Text, nomImpresora, Val(TextBox1.Text), SucCodigo, descolect, canDecimales, EmpCodigo, Label39.Text, vuelto, puerto, NroTimbrado, timbradopc, FechaValidez, Desdevalidez, UsuCodigo, tipoimpresion, "", 0)
             Else
                 Dim tipoimpresion As Int64
                 tipoimpresion = 0
@@ -323,7 +323,7 @@ Namespace Stock
                 timbradopc = funcion.Descripcion_Tabla("NROTIMBRADO", "DETPC", "CODSUCURSAL = " & txtNumSucursal.Tag & " AND CODCOMPROBANTE = " & TextBox3.Tag & " AND IP", IpMaquina, EmpCodigo)
                 Desdevalidez = funcion.Descripcion_Tabla("ISNULL(CONVERT(VARCHAR(20),DESDEVALIDEZ,103),'')", "DETPC", "CODSUCURSAL = " & txtNumSucursal.Tag & " AND CODCOMPROBANTE = " & TextBox3.Tag & " AND IP", IpMaquina, EmpCodigo)
 
-                informe.ImprimirBoletaVentaFarmacia(TextBox6.Text, nomImpresora, Val(TextBox1.Text), txtNumSucursal.Tag, descolect, canDecimales, EmpCodigo, Label39.Text, vuelto, puerto, NroTimbrado, timbradopc, FechaValidez, Desdevalidez, UsuCodigo, tipoimpresion, "", banimpreso)
+                informe.ImprimirBoletaVenta(TextBox6.Text, nomImpresora, Val(TextBox1.Text), txtNumSucursal.Tag, descolect, canDecimales, EmpCodigo, Label39.Text, vuelto, puerto, NroTimbrado, timbradopc, FechaValidez, Desdevalidez, UsuCodigo, tipoimpresion, "", banimpreso)
             End If
         End Sub
 

@@ -9,7 +9,7 @@ Partial Public Class VentasFarmacia
         Campo_clave_tablas = 0
         ' Only lists open orders (ESTADO = 1) of the current company that no sale refers to yet,
         ' so an order cannot be invoiced twice.
-        Buscar_Tabla("PEDIDO P INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = P.CODCOMPROBANTE INNER JOIN VENDEDOR V ON V.CODVENDEDOR = P.CODVENDEDOR INNER JOIN CLIENTES CL ON CL.CODCLIENTE = P.CODCLIENTE INNER JOIN ZONA Z ON CL.CODZONA = Z.CODZONA ", "RTRIM(TC.NUMTIPOCOMPRO) + ' - ' + RTRIM(P.NUMPEDIDO)", "P.CODPEDIDO", "P.NUMPEDIDO", "Buscar Pedido", "P.ESTADO = 1 AND P.CODPEDIDO NOT IN(SELECT VE.CODPEDIDO FROM VENTAS VE WHERE VE.CODPEDIDO = P.CODPEDIDO) AND P.CODEMPRESA = " & Principal.EmpCodigo & vbCrLf &
+        MdBuscador.Buscar_Tabla("PEDIDO P INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = P.CODCOMPROBANTE INNER JOIN VENDEDOR V ON V.CODVENDEDOR = P.CODVENDEDOR INNER JOIN CLIENTES CL ON CL.CODCLIENTE = P.CODCLIENTE INNER JOIN ZONA Z ON CL.CODZONA = Z.CODZONA ", "RTRIM(TC.NUMTIPOCOMPRO) + ' - ' + RTRIM(P.NUMPEDIDO)", "P.CODPEDIDO", "P.NUMPEDIDO", "Buscar Pedido", "P.ESTADO = 1 AND P.CODPEDIDO NOT IN(SELECT VE.CODPEDIDO FROM VENTAS VE WHERE VE.CODPEDIDO = P.CODPEDIDO) AND P.CODEMPRESA = " & Principal.EmpCodigo & vbCrLf &
             " ORDER BY Z.DESZONA DESC, P.FECHAPEDIDO --", "", "", "RTRIM(V.NUMVENDEDOR) +   ' - ' + RTRIM(V.DESVENDEDOR)", "Vendedor", "RTRIM(CL.APELLIDO) + ' ' + RTRIM(CL.NOMBRE)", "Cliente", "P.FECHAPEDIDO", "Fecha", "Z.DESZONA", "Zona", "")
         ' Zero means nothing was chosen. The form then goes back to a blank new invoice.
         If Campo_clave_tablas = 0 Then
@@ -28,7 +28,7 @@ Partial Public Class VentasFarmacia
     Private Sub CargarPresupuesto()
         ' Only lists quotes not yet linked to a sale. The outer join keeps clients without a zone
         ' in the list.
-        Buscar_Tabla("PRESUPUESTOVENTAS P inner join TIPOCOMPROBANTE TC on TC.CODCOMPROBANTE = P.CODCOMPROBANTE inner join VENDEDOR V on V.CODVENDEDOR = P.CODVENDEDOR inner join CLIENTES CL on CL.CODCLIENTE = P.CODCLIENTE left outer join ZONA Z on CL.CODZONA = Z.CODZONA ", "rtrim(TC.NUMTIPOCOMPRO) + ' - ' + rtrim(P.NUMPRESUPUESTO)", "P.CODPRESUPUESTO", "P.NUMPRESUPUESTO", "Buscar Presupuesto", "P.CODVENTA is null and P.CODEMPRESA = " & Principal.EmpCodigo & vbCrLf &
+        MdBuscador.Buscar_Tabla("PRESUPUESTOVENTAS P inner join TIPOCOMPROBANTE TC on TC.CODCOMPROBANTE = P.CODCOMPROBANTE inner join VENDEDOR V on V.CODVENDEDOR = P.CODVENDEDOR inner join CLIENTES CL on CL.CODCLIENTE = P.CODCLIENTE left outer join ZONA Z on CL.CODZONA = Z.CODZONA ", "rtrim(TC.NUMTIPOCOMPRO) + ' - ' + rtrim(P.NUMPRESUPUESTO)", "P.CODPRESUPUESTO", "P.NUMPRESUPUESTO", "Buscar Presupuesto", "P.CODVENTA is null and P.CODEMPRESA = " & Principal.EmpCodigo & vbCrLf &
                      " order by Z.DESZONA desc, P.FECHAPRESUPUESTO --", "", "", "rtrim(V.NUMVENDEDOR) + ' - ' + rtrim(V.DESVENDEDOR)", "Vendedor", "rtrim(CL.APELLIDO) + ' ' + rtrim(CL.NOMBRE)", "Cliente", "convert(varchar(10), P.FECHAPRESUPUESTO, 103)", "Fecha", "Z.DESZONA", "Zona", "")
         If Campo_clave_tablas = 0 Then
             DesBloquearDatosDePedido()
@@ -210,7 +210,7 @@ Partial Public Class VentasFarmacia
         detPedidoNo = New DataTable("detPedidoNo")
         detPedidoNo.Rows.Clear()
         Try
-            detPedidoNo = sentVentas.DsDetallePedidoNoCubierto(TextBox2.Tag, Principal.SucCodigo, Principal.EmpCodigo)
+            detPedidoNo = sentVentasAut.DsDetallePedidoNoCubierto(TextBox2.Tag, Principal.SucCodigo, Principal.EmpCodigo)
 
         Catch ex As Exception
             MsgBox(ex.ToString)

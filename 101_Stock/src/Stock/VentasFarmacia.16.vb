@@ -15,7 +15,7 @@ Partial Public Class VentasFarmacia
 
     Private Sub CargarDatosPresupuesto(ByVal codPresupuesto As Long)
         Dim Dt As New DataTable("PRESUPUESTO")
-        Dt = sentVentas.RecorrerDescripcionPresupuesto(codPresupuesto)
+        Dt = sentPresupuestos.RecorrerDescripcionPresupuesto(codPresupuesto)
         ' An empty result leaves the form untouched.
         If Dt.Rows.Count = 0 Then Exit Sub
         lblPedido.Text = "PRESUPUESTO " + Dt.Rows(0)("NUMTIPOCOMPRO") + " - Nº " + Dt.Rows(0)("NUMPRESUPUESTO")
@@ -67,7 +67,7 @@ Partial Public Class VentasFarmacia
             Dim precioPedido As Decimal
             Dim codProducto As Long
             Dim cantidadAsignada As Decimal
-            detallePresupuesto = sentVentas.RecorrerDetallePresupuesto(codPresupuesto)
+            detallePresupuesto = sentPresupuestos.RecorrerDetallePresupuesto(codPresupuesto)
             limpiarDetalle()
             detVentas.Rows.Clear()
 

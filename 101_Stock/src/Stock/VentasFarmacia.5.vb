@@ -279,7 +279,7 @@ Partial Public Class VentasFarmacia
 
         CalculaPromedioComision()
 
-        CargarParametrosContables()
+        ParametrosContables()
 
         If Me.cmdGrabar.Text = "&Grabar" Then
 

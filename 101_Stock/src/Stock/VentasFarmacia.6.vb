@@ -60,7 +60,7 @@ Partial Public Class VentasFarmacia
                 f.lblMensaje.Text = "Desea eliminar el Comprobante"
                 f.ShowDialog()
                 If f.DialogResult = Windows.Forms.DialogResult.Yes Then
-                    If sentVentas.eliminar(CLng(Val(TextBox1.Text)), CType(txtNumSucursal.Tag, Long), detVentas, detCobranza, UsuCodigo, EmpCodigo, TextBox4.Text, CType(TextBox3.Tag, Long), CType(TextBox6.Tag, Long), CType(TextBox2.Tag, Long), TxtMoneda12.TxtMonedaBase, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, t, TextBox5.Text, detAjustes) = True Then
+                    If sentVentas.eliminar(CLng(Val(TextBox1.Text)), CType(txtNumSucursal.Tag, Long), detVentas, detCobranza, UsuCodigo, EmpCodigo, TextBox4.Text, CType(TextBox3.Tag, Long), CType(TextBox6.Tag, Long), CType(TextBox2.Tag, Long), TxtMoneda12.TxtMonedaBase, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, t, TextBox5.Text) = True Then
                         Mensaje("Registro eliminado correctamente")
                         limpiar()
                         CargarDatos = True
@@ -152,7 +152,7 @@ Partial Public Class VentasFarmacia
     Public Sub EliminarPedidoNoCubierto()
         Try
             If detPedidoNo.Rows.Count > 0 Then
-                Dim pedido As Boolean = sentVentas.EliminarPedidosCubiertos(detPedidoNo)
+                Dim pedido As Boolean = sentVentasAut.EliminarPedidosCubiertos(detPedidoNo)
                 If Not pedido Then
                     MessageBox.Show("Verifique:" & vbCrLf & "No se han eliminados los Pedidos No Cubiertos.", "ATENCIÓN")
                 End If
@@ -163,7 +163,7 @@ Partial Public Class VentasFarmacia
     End Sub
     Public Sub VerificarPedidosNoCubiertos()
         Try
-            Dim pedido As Boolean = sentVentas.EliminarPedidosNoCubiertosViejos()
+            Dim pedido As Boolean = sentVentasAut.EliminarPedidosNoCubiertosViejos()
             If Not pedido Then
                 MessageBox.Show("No se han eliminado pedidos viejos.")
             End If

@@ -485,7 +485,7 @@ Partial Public Class VentasFarmacia
         ' '+' opens ClienteMostrador, prefilled when a customer is already shown. Cancelling
         ' clears the customer code, number and name.
         If Key = 43 And Not TextBox2.ReadOnly Then
-            Dim buscarClientes As New ClienteMostrador
+            Dim buscarClientes As New ClienteMostrador2
             If Label19.Text = "" Then
                 buscarClientes.TextBox2.Text = ""
             Else

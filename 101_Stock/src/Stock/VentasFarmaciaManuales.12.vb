@@ -264,7 +264,7 @@ Partial Public Class VentasFarmaciaManuales
         If Me.Tag = 1 Then 'Factura Formato Nuevo
             RPDoc.SetDataSource(Reportes.impFacturaNuevoFormato(appPath, EmpCodigo, EmpDescripcion, txtNumSucursal.Tag, SucDescripcion, TextBox1.Text, canDecimales, cantidadLineas))
         Else
-            RPDoc.SetDataSource(Reportes.impFacturaNuevoFormatoContinuoFarmacia(appPath, EmpCodigo, EmpDescripcion, txtNumSucursal.Tag, SucDescripcion, TextBox1.Text, canDecimales, cantidadLineas))
+            RPDoc.SetDataSource(Reportes.impFacturaNuevoFormatoContinuo(appPath, EmpCodigo, EmpDescripcion, txtNumSucursal.Tag, SucDescripcion, TextBox1.Text, canDecimales, cantidadLineas))
         End If
 
         RPDoc.PrintOptions.PrinterName = nomImpresora

@@ -315,7 +315,7 @@ Partial Public Class VentasFarmaciaManuales
     End Sub
 
     Public Sub CargarCliente()
-        Dim oForm As New Stock.ClienteMostrador
+        Dim oForm As New Stock.ClienteMostrador2
         Dim func As Funcion.Funcion = New Funcion.Funcion
         Dim e As System.EventArgs
         ' Reset so a key left from an earlier search is not read after the client dialog closes.

@@ -345,7 +345,7 @@ Partial Public Class VentasFarmaciaManuales
                 timbradopc = funcion.Descripcion_Tabla("NROTIMBRADO", "DETPC", "CODSUCURSAL = " & txtNumSucursal.Tag & " AND CODCOMPROBANTE = " & TextBox3.Tag & " AND IP", IpMaquina, EmpCodigo)
                 Desdevalidez = funcion.Descripcion_Tabla("ISNULL(CONVERT(VARCHAR(20),DESDEVALIDEZ,103),'')", "DETPC", "CODSUCURSAL = " & txtNumSucursal.Tag & " AND CODCOMPROBANTE = " & TextBox3.Tag & " AND IP", IpMaquina, EmpCodigo)
 
-                informe.ImprimirBoletaVentaFarmacia(TextBox6.Text, nomImpresora, Val(TextBox1.Text), txtNumSucursal.Tag, des, canDecimales, EmpCodigo, Label39.Text, vuelto, puerto, NroTimbrado, timbradopc, FechaValidez, Desdevalidez, UsuCodigo, mercol, "", banimpreso)
+                informe.ImprimirBoletaVenta(TextBox6.Text, nomImpresora, Val(TextBox1.Text), txtNumSucursal.Tag, des, canDecimales, EmpCodigo, Label39.Text, vuelto, puerto, NroTimbrado, timbradopc, FechaValidez, Desdevalidez, UsuCodigo, mercol, "", banimpreso)
             Else
                 mercol = 0
                 des = funcion.Descripcion_Tabla("DESCOBRADOR", "COBRADOR", "NUMCOBRADOR", NumCobrador, EmpCodigo)
@@ -354,7 +354,7 @@ Partial Public Class VentasFarmaciaManuales
                 timbradopc = funcion.Descripcion_Tabla("NROTIMBRADO", "DETPC", "CODSUCURSAL = " & txtNumSucursal.Tag & " AND CODCOMPROBANTE = " & TextBox3.Tag & " AND IP", IpMaquina, EmpCodigo)
                 Desdevalidez = funcion.Descripcion_Tabla("ISNULL(CONVERT(VARCHAR(20),DESDEVALIDEZ,103),'')", "DETPC", "CODSUCURSAL = " & txtNumSucursal.Tag & " AND CODCOMPROBANTE = " & TextBox3.Tag & " AND IP", IpMaquina, EmpCodigo)
 
-                informe.ImprimirBoletaVentaFarmacia(TextBox6.Text, nomImpresora, Val(TextBox1.Text), txtNumSucursal.Tag, des, canDecimales, EmpCodigo, Label39.Text, vuelto, puerto, NroTimbrado, timbradopc, FechaValidez, Desdevalidez, UsuCodigo, mercol, "", banimpreso)
+                informe.ImprimirBoletaVenta(TextBox6.Text, nomImpresora, Val(TextBox1.Text), txtNumSucursal.Tag, des, canDecimales, EmpCodigo, Label39.Text, vuelto, puerto, NroTimbrado, timbradopc, FechaValidez, Desdevalidez, UsuCodigo, mercol, "", banimpreso)
             End If
 
         End If

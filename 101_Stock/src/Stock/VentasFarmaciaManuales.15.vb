@@ -78,7 +78,7 @@ Partial Public Class VentasFarmaciaManuales
         ' Only orders with ESTADO = 1 that no sale references yet, for the current company. The
         ' trailing -- turns any text appended after the condition on that line into an SQL
         ' comment.
-        Buscar_Tabla("PEDIDO P INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = P.CODCOMPROBANTE " & _
+        MdBuscador.Buscar_Tabla("PEDIDO P INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = P.CODCOMPROBANTE " & _
                      "INNER JOIN VENDEDOR V ON V.CODVENDEDOR = P.CODVENDEDOR " & _
                      "INNER JOIN CLIENTES CL ON CL.CODCLIENTE = P.CODCLIENTE " & _
                      "INNER JOIN ZONA Z ON CL.CODZONA = Z.CODZONA ", "RTRIM(TC.NUMTIPOCOMPRO) + ' - ' + RTRIM(P.NUMPEDIDO)", "P.CODPEDIDO", "P.NUMPEDIDO", "Buscar Pedido", "P.ESTADO = 1 AND P.CODPEDIDO NOT IN(SELECT VE.CODPEDIDO FROM VENTAS VE WHERE VE.CODPEDIDO = P.CODPEDIDO) AND P.CODEMPRESA = " & EmpCodigo & vbCrLf & _
@@ -102,7 +102,7 @@ Partial Public Class VentasFarmaciaManuales
     Private Sub CargarPresupuesto()
         ' Only quotes without a CODVENTA, meaning not yet invoiced; style 103 shows the date as
         ' dd/mm/yyyy.
-        Buscar_Tabla("PRESUPUESTOVENTAS P inner join TIPOCOMPROBANTE TC on TC.CODCOMPROBANTE = P.CODCOMPROBANTE inner join VENDEDOR V on V.CODVENDEDOR = P.CODVENDEDOR inner join CLIENTES CL on CL.CODCLIENTE = P.CODCLIENTE left outer join ZONA Z on CL.CODZONA = Z.CODZONA ", "rtrim(TC.NUMTIPOCOMPRO) + ' - ' + rtrim(P.NUMPRESUPUESTO)", "P.CODPRESUPUESTO", "P.NUMPRESUPUESTO", "Buscar Presupuesto", "P.CODVENTA is null and P.CODEMPRESA = " & EmpCodigo & vbCrLf & _
+        MdBuscador.Buscar_Tabla("PRESUPUESTOVENTAS P inner join TIPOCOMPROBANTE TC on TC.CODCOMPROBANTE = P.CODCOMPROBANTE inner join VENDEDOR V on V.CODVENDEDOR = P.CODVENDEDOR inner join CLIENTES CL on CL.CODCLIENTE = P.CODCLIENTE left outer join ZONA Z on CL.CODZONA = Z.CODZONA ", "rtrim(TC.NUMTIPOCOMPRO) + ' - ' + rtrim(P.NUMPRESUPUESTO)", "P.CODPRESUPUESTO", "P.NUMPRESUPUESTO", "Buscar Presupuesto", "P.CODVENTA is null and P.CODEMPRESA = " & EmpCodigo & vbCrLf & _
                       " order by Z.DESZONA desc, P.FECHAPRESUPUESTO --", "", "", "rtrim(V.NUMVENDEDOR) + " & _
                         "' - ' + rtrim(V.DESVENDEDOR)", "Vendedor", "rtrim(CL.APELLIDO) + ' ' + rtrim(CL.NOMBRE)", "Cliente", "convert(varchar(10), P.FECHAPRESUPUESTO, 103)", "Fecha", "Z.DESZONA", "Zona", "")
 
@@ -321,7 +321,7 @@ Partial Public Class VentasFarmaciaManuales
         Try
             ' On failure the error is shown and detPedidoNo stays the new, empty table created
             ' above.
-            detPedidoNo = sentVentas.DsDetallePedidoNoCubierto(TextBox2.Tag, SucCodigo, EmpCodigo)
+            detPedidoNo = sentVentasAut.DsDetallePedidoNoCubierto(TextBox2.Tag, SucCodigo, EmpCodigo)
 
         Catch ex As Exception
             MsgBox(ex.ToString)

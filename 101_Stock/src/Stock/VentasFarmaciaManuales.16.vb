@@ -90,7 +90,7 @@ Partial Public Class VentasFarmaciaManuales
     End Sub
     Private Sub CargarDatosPresupuesto(ByVal codPresupuesto As Long)
         Dim PresupuestoDT As New DataTable("PRESUPUESTO")
-        PresupuestoDT = sentVentas.RecorrerDescripcionPresupuesto(codPresupuesto)
+        PresupuestoDT = sentPresupuestos.RecorrerDescripcionPresupuesto(codPresupuesto)
         ' An unknown quote leaves the form exactly as it was.
         If PresupuestoDT.Rows.Count = 0 Then Exit Sub
         lblPedido.Text = "PRESUPUESTO " + PresupuestoDT.Rows(0).Item("NUMTIPOCOMPRO") + " - Nº " + PresupuestoDT.Rows(0).Item("NUMPRESUPUESTO")
@@ -151,7 +151,7 @@ Partial Public Class VentasFarmaciaManuales
         Dim nPrecioVenta As Decimal
         Try
 
-            detallePresupuesto = sentVentas.RecorrerDetallePresupuesto(codPresupuesto)
+            detallePresupuesto = sentPresupuestos.RecorrerDetallePresupuesto(codPresupuesto)
 
             limpiarDetalle()
 

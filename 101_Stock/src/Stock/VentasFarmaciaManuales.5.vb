@@ -291,11 +291,11 @@ Partial Public Class VentasFarmaciaManuales
             'Calculo del promedio de Comision
             CalculaPromedioComision()
             '--------- carga configuacion contable tabla contadirectiva
-            Principal.CargarParametrosContables()
+            Principal.ParametrosContables()
             ' The button caption picks the mode: "&Grabar" inserts and "&GrabarMod." updates.
             ' These are two separate If blocks.
             If Me.cmdGrabar.Text = "&Grabar" Then
-                TextBox1.Text = sentVentas.insertarConCobroFarmaciaManuales(TextBox6.Tag, UsuarioVenta, Principal.EmpCodigo, txtNumSucursal.Tag, TextBox2.Tag, TextBox3.Tag, TextBox4.Text, CDate(TextBox5.Text),
+                TextBox1.Text = sentVentas.insertarConCobroFarmacia(TextBox6.Tag, UsuarioVenta, Principal.EmpCodigo, txtNumSucursal.Tag, TextBox2.Tag, TextBox3.Tag, TextBox4.Text, CDate(TextBox5.Text),
                      TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TxtMoneda7.Tag, TxtMoneda8.Tag, TxtMoneda11.Tag, TxtMoneda10.TxtMonedaBase, 0, TextBox7.Tag, TextBox28.Tag, Estado, TextBox11.Text, detVentas, detCobranza, TextBox13.Text, Principal.IpMaquina, tipoprecio, TextBox18.Text, Principal.IpMaquina2, codcompro, TxtMoneda27.TxtMonedaBase, TextBox29.Tag, TextBox20.Tag, TextBox24.Tag, TextBox21.Tag, TextBox23.Tag, txtNumSucursal.Text, promediocomision, numSucursalPertenece, Principal.NroTimbrado, Principal.NumCaja, vuelto, TextBox27.Tag, dtFormaCobro, dtCheque, dtTarjeta, dtNotaCredito, dtDeposito, Principal.CodCobrador, StockNegativo, codapoyo, Timbrado, Principal.IVA_VENTAS, Principal.IRE_VENTAS, Principal.IRP_RSP_VENTAS, Principal.NOIMPUTA_VENTAS, Val(lblPedido.Tag), 0, 0, "0")
 
                 ' The insert returns the new CODVENTA in TextBox1, and 0 means nothing was saved.

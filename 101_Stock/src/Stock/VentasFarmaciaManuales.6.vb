@@ -76,7 +76,7 @@ Partial Public Class VentasFarmaciaManuales
                     ' After a successful delete, CargarDatos must be True before VerificarDatos,
                     ' or the record list is not reloaded and navigation could still reach the
                     ' deleted sale.
-                    If sentVentas.eliminar(Val(TextBox1.Text), txtNumSucursal.Tag, detVentas, detCobranza, Principal.UsuCodigo, Principal.EmpCodigo, TextBox4.Text, TextBox3.Tag, TextBox6.Tag, TextBox2.Tag, TxtMoneda12.TxtMonedaBase, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, Tableventa, TextBox5.Text, detAjustes) = True Then
+                    If sentVentas.eliminar(Val(TextBox1.Text), txtNumSucursal.Tag, detVentas, detCobranza, Principal.UsuCodigo, Principal.EmpCodigo, TextBox4.Text, TextBox3.Tag, TextBox6.Tag, TextBox2.Tag, TxtMoneda12.TxtMonedaBase, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, Tableventa, TextBox5.Text) = True Then
                         Mensaje("Registro eliminado correctamente")
                         limpiar()
                         CargarDatos = True
@@ -224,7 +224,7 @@ Partial Public Class VentasFarmaciaManuales
         Try
 
             If detPedidoNo.Rows.Count > 0 Then
-                If Not sentVentas.EliminarPedidosCubiertos(detPedidoNo) Then
+                If Not sentVentasAut.EliminarPedidosCubiertos(detPedidoNo) Then
                     MessageBox.Show("Verifique:" + vbNewLine + "No se han eliminados los Pedidos No Cubiertos.", "ATENCIÓN")
                 End If
             End If
@@ -235,7 +235,7 @@ Partial Public Class VentasFarmaciaManuales
     Public Sub VerificarPedidosNoCubiertos()
 
         Try
-            If Not sentVentas.EliminarPedidosNoCubiertosViejos Then
+            If Not sentVentasAut.EliminarPedidosNoCubiertosViejos Then
                 MessageBox.Show("No se han eliminado pedidos viejos.")
             End If
         Catch ex As Exception

@@ -506,7 +506,7 @@ Partial Public Class VentasFarmaciaManuales
                 Mensaje("Ingrese datos del Nuevo Cliente")
 
                 ' Filtrar Clientes
-                Dim FrmNuevoCliente As New ClienteMostrador
+                Dim FrmNuevoCliente As New ClienteMostrador2
 
                 FrmNuevoCliente.TextBox7.Tag = CodCobrador
                 FrmNuevoCliente.TextBox2.Text = ""

@@ -295,7 +295,7 @@ Partial Public Class VentasManual
         End If
     End Sub
     Public Sub CargarCliente()
-        Dim frm As New ClienteMostrador
+        Dim frm As New ClienteMostrador2
         Dim ft As New Funcion.Funcion
         ' Cleared first so that only a key set during this dialog remains.
         Campo_clave_tablas = 0

@@ -13,7 +13,7 @@ Namespace Stock
             Dim dtPre As New DataTable("PRESUPUESTO")
             Dim codLista As Long
 
-            dtPre = sentVentas.RecorrerDescripcionPresupuesto(codPresupuesto)
+            dtPre = sentPresupuestos.RecorrerDescripcionPresupuesto(codPresupuesto)
             ' An empty result leaves the form as it was.
             If dtPre.Rows.Count = 0 Then
                 Exit Sub
@@ -78,7 +78,7 @@ Namespace Stock
             Dim msgPrecio As TxtMoneda.TxtMoneda
 
             Try
-                detallePresupuesto = sentVentas.RecorrerDetallePresupuesto(codPresupuesto)
+                detallePresupuesto = sentPresupuestos.RecorrerDetallePresupuesto(codPresupuesto)
 
                 ' Existing lines are cleared so that the quote replaces whatever had been entered
                 ' before.

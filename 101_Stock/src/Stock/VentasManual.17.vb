@@ -227,7 +227,7 @@ Partial Public Class VentasManual
         Loop While (Numentrada.Trim.Length > 13 And (sentFuncion.Descripcion_Tabla("CODCLIENTE", "CLIENTES", "NUMFICHA", Me.TextBox2.Tag, EmpCodigo) <> Me.txtNumSucursal.Tag And (sentFuncion.Descripcion_Tabla("NUMFICHA", "CLIENTESFICHAS", "CODCLIENTE", Me.TextBox2.Tag, EmpCodigo & " AND CODSUCURSAL = " & Me.txtNumSucursal.Tag) <> "0" Or sentFuncion.Descripcion_Tabla("NUMFICHA", "CLIENTESFICHAS", "CODCLIENTE", Me.TextBox2.Tag, EmpCodigo & " AND CODSUCURSAL = " & Me.txtNumSucursal.Tag) <> "0")))
 
         If Numentrada.Trim <> "" Then
-            If (sentVentas.InsertarFichaCliente(Val(Me.TextBox2.Tag), Me.Label19.Text.Trim, Me.txtNumSucursal.Tag, Me.lblDescripSuc.Text, Numentrada, UsuCodigo, EmpCodigo)) Then
+            If (sentFichas.Insertar(Val(Me.TextBox2.Tag), Me.Label19.Text.Trim, Me.txtNumSucursal.Tag, Me.lblDescripSuc.Text, Numentrada, UsuCodigo, EmpCodigo)) Then
                 MsgBox("Ficha actualizada", MsgBoxStyle.OkOnly, "Aviso")
             Else
                 MsgBox("Ficha no fue actualizada")

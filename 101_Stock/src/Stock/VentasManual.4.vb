@@ -265,7 +265,7 @@ Partial Public Class VentasManual
 
         Call CalculaPromedioComision()
 
-        Call CargarParametrosContables()
+        Call ParametrosContables()
         ' The button caption, including the & accelerator, decides between insert and update. Both
         ' strings must match exactly.
         If Me.cmdGrabar.Text = "&Grabar" Then

@@ -75,7 +75,7 @@ Partial Public Class VentasManual
                                             If sentVentas.eliminar(Val(TextBox1.Text), CLng(txtNumSucursal.Tag), detVentas,
                                                                    detCobranza, UsuCodigo, EmpCodigo,
                                                                    TextBox4.Text, CLng(TextBox3.Tag), CLng(TextBox6.Tag), CLng(TextBox2.Tag), TxtMoneda12.TxtMonedaBase,
-                                                                   TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, CONDICION, TextBox5.Text, detAjustes) = True Then
+                                                                   TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, CONDICION, TextBox5.Text) = True Then
                                                 Mensaje("Registro eliminado correctamente")
                                                 limpiar()
                                                 ' The record set is marked stale so that
@@ -111,7 +111,7 @@ Partial Public Class VentasManual
             ' Does nothing when there are no rows. Errors are shown to the user and never passed
             ' on to the caller.
             If detPedidoNo.Rows.Count > 0 Then
-                If sentVentas.EliminarPedidosCubiertos(detPedidoNo) = False Then
+                If sentVentasAut.EliminarPedidosCubiertos(detPedidoNo) = False Then
                     MessageBox.Show("Verifique:" & vbNewLine & "No se han eliminados los Pedidos No Cubiertos.", "ATENCIÓN")
                 End If
             End If
@@ -261,7 +261,7 @@ Partial Public Class VentasManual
     Public Sub VerificarPedidosNoCubiertos()
         Try
             ' A failure is reported to the user and not thrown, so the caller keeps running.
-            If sentVentas.EliminarPedidosNoCubiertosViejos = False Then
+            If sentVentasAut.EliminarPedidosNoCubiertosViejos = False Then
                 MessageBox.Show("No se han eliminado pedidos viejos.")
             End If
         Catch ex As Exception

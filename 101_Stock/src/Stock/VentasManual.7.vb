@@ -386,7 +386,7 @@ Partial Public Class VentasManual
             ' '+' (43) opens the new-customer form, but only while the field is editable.
             If (KeyAscii = 43) And TextBox2.ReadOnly = False Then
                 Mensaje("Ingrese datos del Nuevo Cliente")
-                Dim frm As New ClienteMostrador
+                Dim frm As New ClienteMostrador2
                 frm.TextBox7.Tag = Principal.CodCobrador
                 frm.TextBox2.Text = ""
                 If Label19.Text = "" Then

@@ -13,9 +13,9 @@ Partial Public Class VentasManual
                 'GENERACION DE ACUERDOS
                 If clienteKey = "0" Then
                     If sentFuncion.Validar_Tabla_Sin_Max("count(CODCLIENTE)", "CLIENTES", "NUMCLIENTE", TextBox2.Text.Replace("'", "''")) > 1 Then
-                        BD.MdBuscador.Buscar_Tabla_Ultimo("CLIENTES C ", "RTRIM(C.APELLIDO) + ' ' + RTRIM(C.NOMBRE)", "C.CODCLIENTE", "RTRIM(C.NUMCLIENTE)", "Clientes con número: " & TextBox2.Text.Trim, "ISNULL(C.ESTADOCLIENTE,0) = 0 AND C.NUMCLIENTE = '" & TextBox2.Text.Trim.Replace("'", "''") & "' and C.CODEMPRESA =", "", "", "RTRIM(C.RUC)", "RUC", "RTRIM(C.NUMFICHA)", "FICHA", "RTRIM(C.TELEFONO)", "TELEFONO", "", "")
-                        If BD.MdBuscador.Campo_clave_tablas <> 0 Then
-                            TextBox2.Tag = BD.MdBuscador.Campo_clave_tablas
+                        MdBuscador.Buscar_Tabla_Ultimo("CLIENTES C ", "RTRIM(C.APELLIDO) + ' ' + RTRIM(C.NOMBRE)", "C.CODCLIENTE", "RTRIM(C.NUMCLIENTE)", "Clientes con número: " & TextBox2.Text.Trim, "ISNULL(C.ESTADOCLIENTE,0) = 0 AND C.NUMCLIENTE = '" & TextBox2.Text.Trim.Replace("'", "''") & "' and C.CODEMPRESA =", "", "", "RTRIM(C.RUC)", "RUC", "RTRIM(C.NUMFICHA)", "FICHA", "RTRIM(C.TELEFONO)", "TELEFONO", "", "")
+                        If MdBuscador.Campo_clave_tablas <> 0 Then
+                            TextBox2.Tag = MdBuscador.Campo_clave_tablas
                         End If
 
                     Else
