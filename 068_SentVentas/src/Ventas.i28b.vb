@@ -231,4 +231,90 @@ Partial Public Class Ventas
                          CStr(Val(codClienteprofesional & "")), CLng(Val(codruta & "")), 0, 0, 0, 0, "0", "", "")
     End Function
 
+    ''' <summary>The company's first and last sale (0 when it has none): the ends the unified sales screen moves between.</summary>
+    Public Function Extremos(ByVal codigo_empresa As Long) As DataTable
+        Return Leer("SELECT ISNULL(MIN(CODVENTA), 0) AS CODVENTA FROM VENTAS WHERE CODEMPRESA = @EMPRESA AND ESTADO <> 5 " &
+                    "UNION ALL SELECT ISNULL(MAX(CODVENTA), 0) FROM VENTAS WHERE CODEMPRESA = @EMPRESA AND ESTADO <> 5", "@EMPRESA", codigo_empresa).Tables(0)
+    End Function
+
+    ''' <summary>
+    ''' The company's sales around a sale (up to cantidad before it, and it with up to cantidad after
+    ''' it), in code order, as the unified sales screen walks them; annulled ones (ESTADO 5) left
+    ''' out. The price type, net sale, estimate and advance the screen hands in narrow nothing: the
+    ''' sale keeps none of them (as its search by number, which narrows by company only).
+    ''' </summary>
+    Public Function DTRecorrerCodigoOptimizado(ByVal codigo_empresa As Long, ByVal tipoprecio As Integer, ByVal cantidad As Short, ByVal pos As Long,
+                                               ByVal tipoventaneta As Integer, ByVal con_presupuesto As String, ByVal anticipo As Integer) As DataTable
+        Return Leer("SELECT codventa FROM (SELECT TOP (@CANTIDAD) CODVENTA FROM VENTAS WHERE CODEMPRESA = @EMPRESA AND ESTADO <> 5 AND CODVENTA < @POS ORDER BY CODVENTA DESC) A " &
+                    "UNION ALL SELECT codventa FROM (SELECT TOP (@CANTIDAD + 1) CODVENTA FROM VENTAS WHERE CODEMPRESA = @EMPRESA AND ESTADO <> 5 AND CODVENTA >= @POS ORDER BY CODVENTA) B " &
+                    "ORDER BY codventa", "@CANTIDAD", cantidad, "@EMPRESA", codigo_empresa, "@POS", pos).Tables(0)
+    End Function
+
+    ''' <summary>
+    ''' The sale's header as the unified sales screens show it: its customer, voucher, currency,
+    ''' seller, branch, condition, user and time of entry, the estimate it took in, and the
+    ''' transaction. What the sale does not keep (work, payment form, advance, net discount, the
+    ''' seller's consultation) comes back empty or 0.
+    ''' </summary>
+    Public Function DTRecorrerDescripcion(ByVal codigo_de_busqueda As Long, ByVal codigo_empresa As Long) As DataTable
+        Return Leer("SELECT V.CODVENTA, V.CODCLIENTE, RTRIM(C.NUMCLIENTE) AS NUMCLIENTE, RTRIM(C.APELLIDO) + ', ' + RTRIM(C.NOMBRE) AS NOMBRECLIENTE, " &
+                    "V.CODCOMPROBANTE, RTRIM(TC.NUMTIPOCOMPRO) AS NUMTIPOCOMPRO, RTRIM(TC.DESCOMPROBANTE) AS DESCOMPROBANTE, RTRIM(V.NUMVENTA) AS NUMVENTA, " &
+                    "CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS FECHAVENTA, CONVERT(VARCHAR(19), V.FECGRA, 120) AS HORAFECGRA, " &
+                    "V.CODMONEDA, RTRIM(M.NUMMONEDA) AS NUMMONEDA, RTRIM(M.DESMONEDA) AS DESMONEDA, " &
+                    "V.CODVENDEDOR, RTRIM(VD.NUMVENDEDOR) AS NUMVENDEDOR, RTRIM(VD.DESVENDEDOR) AS DESVENDEDOR, '' AS DESCUENTONETO, 0 AS CONSULTA, " &
+                    "V.ESTADO, V.COTIZACION1, V.COTIZACION2, V.TOTALEXENTA, V.TOTALGRAVADA, V.TOTALIVA, V.TOTALDESCUENTO, V.TIPOVENTA, V.MODALIDADPAGO, " &
+                    "ISNULL(V.PORCENTAJEDESCUENTO, 0) AS PORCENTAJEDESCUENTO, ISNULL(V.DIRENVIO, '') AS DIRENVIO, 0 AS PORCENTAJE_ANTICIPO, " &
+                    "ISNULL(V.CODCONDICION, 0) AS CODCONDICION, ISNULL(RTRIM(CP.NUMCONDICION), '') AS NUMCONDICION, ISNULL(RTRIM(CP.DESCONDICION), '') AS DESCONDICION, " &
+                    "V.CODSUCURSAL, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " &
+                    "ISNULL(RTRIM(TP.NUMTIPOCOMPRO), '') AS NUMCOMPROPRESU, ISNULL(RTRIM(P.NUMPRESUPUESTO), '') AS NUMPRESUPUESTO, " &
+                    "'' AS NUMOBRA, '' AS CODOBRA, '' AS DESOBRA, ISNULL(RTRIM(U.DESUSUARIO), '') AS USUARIO, 0 AS CONDICIONVENTA, '' AS NUMFORCOBRO, '' AS DESFORCOBRO, " &
+                    "ISNULL(V.CODTIPOTRANSACCION, 0) AS CODTIPOTRANSACCION, ISNULL(RTRIM(TT.NUMTIPOTRANSACCION), '') AS NUMTIPOTRANSACCION, " &
+                    "ISNULL(RTRIM(TT.DESTIPOTRANSACCION), '') AS DESTIPOTRANSACCION " &
+                    "FROM VENTAS V INNER JOIN CLIENTES C ON C.CODCLIENTE = V.CODCLIENTE INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE " &
+                    "INNER JOIN MONEDA M ON M.CODMONEDA = V.CODMONEDA INNER JOIN VENDEDOR VD ON VD.CODVENDEDOR = V.CODVENDEDOR INNER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " &
+                    "LEFT JOIN CONDICIONPAGO CP ON CP.CODCONDICION = V.CODCONDICION LEFT JOIN USUARIO U ON U.CODUSUARIO = V.CODUSUARIO " &
+                    "LEFT JOIN PRESUPUESTOVENTAS P ON P.CODVENTAS = V.CODVENTA LEFT JOIN TIPOCOMPROBANTE TP ON TP.CODCOMPROBANTE = P.CODCOMPROBANTE " &
+                    "LEFT JOIN TIPOTRANSACCION TT ON TT.CODTIPOTRANSACCION = V.CODTIPOTRANSACCION " &
+                    "WHERE V.CODVENTA = @VENTA AND V.CODEMPRESA = @EMPRESA", "@VENTA", codigo_de_busqueda, "@EMPRESA", codigo_empresa).Tables(0)
+    End Function
+
+    ''' <summary>
+    ''' The estimate's lines with the product's present prices in the branch, wholesale (customer
+    ''' type 1) and retail (2), and their currencies: the unified sales screens check that the
+    ''' estimate's list price still holds before invoicing it.
+    ''' </summary>
+    Public Function drDetallePresupuestoAnticipo(ByVal codigo_presupuesto As Long, ByVal codigo_empresa As Long, ByVal codigo_sucursal As Long) As DataTable
+        Return Leer(DetallePresupuestoConPrecios, "@PRESUPUESTO", codigo_presupuesto, "@EMPRESA", codigo_empresa, "@SUCURSAL", codigo_sucursal).Tables(0)
+    End Function
+
+    ''' <summary>The same lines as drDetallePresupuestoAnticipo, read one by one (the caller closes the reader and its connection).</summary>
+    Public Function drDetallePresupuesto(ByVal codigo_presupuesto As Long, ByVal codigo_empresa As Long, ByVal codigo_sucursal As Long) As SqlDataReader
+        Dim comando As New SqlCommand(DetallePresupuestoConPrecios, New BD.ABD().Abrir())
+        comando.Parameters.AddWithValue("@PRESUPUESTO", codigo_presupuesto)
+        comando.Parameters.AddWithValue("@EMPRESA", codigo_empresa)
+        comando.Parameters.AddWithValue("@SUCURSAL", codigo_sucursal)
+        Return comando.ExecuteReader(CommandBehavior.CloseConnection)
+    End Function
+
+    Private Const DetallePresupuestoConPrecios As String =
+        "SELECT D.CODPRODUCTO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, ISNULL(RTRIM(P.DESPRODUCTO), '') AS DESPRODUCTO, D.CANTIDAD AS CANTIDADVENTA, " &
+        "D.PRECIOVENTABRUTO, ISNULL(D.PRECIOVENTALISTA, 0) AS PRECIOVENTALISTA, ISNULL(D.COSTOULTIMO, 0) AS COSTOULTIMO, ISNULL(D.IVA, 0) AS IVA, " &
+        "ISNULL(D.DESCUENTO, 0) AS [DESC], P.CODMONEDA, ISNULL(P.COSTOPP, 0) AS COSTOPP, " &
+        "ISNULL(PM.PRECIOVENTA, 0) AS PRECIOMAYORISTA, ISNULL(PM.CODMONEDA, P.CODMONEDA) AS MONEDAPRECIOMAYORISTA, " &
+        "ISNULL(PN.PRECIOVENTA, 0) AS PRECIOMINORISTA, ISNULL(PN.CODMONEDA, P.CODMONEDA) AS MONEDAPRECIOMINORISTA " &
+        "FROM PRESUPUESTOVENTASDETALLE D INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO " &
+        "LEFT JOIN PRECIO PM ON PM.CODPRODUCTO = D.CODPRODUCTO AND PM.CODTIPOCLIENTE = 1 AND PM.CODSUCURSAL = @SUCURSAL AND PM.CODEMPRESA = @EMPRESA " &
+        "LEFT JOIN PRECIO PN ON PN.CODPRODUCTO = D.CODPRODUCTO AND PN.CODTIPOCLIENTE = 2 AND PN.CODSUCURSAL = @SUCURSAL AND PN.CODEMPRESA = @EMPRESA " &
+        "WHERE D.CODPRESUPUESTO = @PRESUPUESTO ORDER BY D.LINEANUMERO"
+
+    ''' <summary>The remission's lines, as the delivery screens read them, for the sale that invoices it.</summary>
+    Public Function dtDetalleRemision2(ByVal codempresa As Long, ByVal codremision As Long) As DataTable
+        Return New sentEntregaMercaderia.EntregaMercaderia().dtDetalleRemision2(codempresa, codremision)
+    End Function
+
+    ''' <summary>The product's data and price (Productos_Datos) as the table itself.</summary>
+    Public Function Productos_Datos_DT(ByVal codigo_de_producto As Long, ByVal codigo_empresa As Long, ByVal codigo_sucursal As Long, ByVal codigo_tipolista As Long, ByVal codigo_moneda As Long) As DataTable
+        Return Productos_Datos(codigo_de_producto, codigo_empresa, codigo_sucursal, codigo_tipolista, codigo_moneda).Tables(0)
+    End Function
+
 End Class

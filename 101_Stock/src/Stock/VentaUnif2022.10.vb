@@ -18,8 +18,8 @@ Partial Public Class VentaUnif2022
     Inherits System.Windows.Forms.Form
 
 
-    Private objVentas As SentVentas.Ventas
-    Private objAutorizacion As SentAutorizacion.Autorizacion
+    Private objVentas As New SentVentas.Ventas
+    Private objAutorizacion As New SentAutorizacion.Autorizacion
 
 
     ''' <summary>
@@ -31,7 +31,7 @@ Partial Public Class VentaUnif2022
         If PCElectronico Then
             Dim fac As IDocumentoElectronico = New VentaDE(EmpCodigo)
 
-            If Configuracion.config.Asincrono = TipoEnvio.Asincrono Then
+            If Configuracion.config.Asincrono = EnvioAsincrono.SiAsincrono Then
 
                 Dim dataTable As DataTable
                 dataTable = FuncionFE.makeDataTable(New String() {"CODVENTA"})
@@ -294,7 +294,7 @@ Partial Public Class VentaUnif2022
         ' The return lookup runs in parallel with the header load. It is started only when the
         ' sale exists, so the Wait below is reached only after Start.
         Dim tDevolucion As Task = New Task(Sub()
-                                               Dim objSentDevolucion As SentVenta.Ventas.SentDevolucion = New SentVenta.Ventas.SentDevolucion
+                                               Dim objSentDevolucion As New SentDevolucion.Devolucion
                                                dtDetalleVenta = objSentDevolucion.verificarDevolucionesConAfecta(New Object() {TxtCodventa.Text})
                                            End Sub)
 

@@ -15,7 +15,7 @@ Partial Public Class VentaUnif2022
         dtMoverVentas.Dispose()
         dtMoverVentas.Clear()
         Dim DTCompletoDetalle As DataTable
-        dtMoverVentas = DTRecorrerDescripcion(Val(TxtCodventa.Text.Trim), Principal.EmpCodigo)
+        dtMoverVentas = sentVentas.DTRecorrerDescripcion(Val(TxtCodventa.Text.Trim), Principal.EmpCodigo)
         DTCompletoDetalle = New DataTable
         Dim DTDatosDE As New DataTable
         Dim Tarea As Task
@@ -26,7 +26,7 @@ Partial Public Class VentaUnif2022
 
         If dtMoverVentas.Rows.Count > 0 Then
             Tarea.Start()
-            DTDatosDE = DatosVentaDE(TxtCodventa.Text)
+            DTDatosDE = sentfuncion.DatosVentaDE(TxtCodventa.Text)
             ' Each Tag gets the internal code and each Text the number the user sees. A DBNull in
             ' any of these columns throws on assignment and stops the load partway through the
             ' header.
@@ -149,7 +149,7 @@ Partial Public Class VentaUnif2022
     Sub CargaFacturaCobrar()
         myDataSet2 = New DataSet
         Dim Drc As SqlDataReader
-        Drc = drfaccob(Val(TxtCodventa.Text))
+        Drc = sentVentas.drfaccob(Val(TxtCodventa.Text))
         ' The payment grid is cleared and its table rebuilt before reading, so instalments from
         ' the previously shown sale never mix in.
         LimpiaFormaPago()

@@ -26,7 +26,7 @@ Partial Public Class VentaUnif2022
             TextBox12.DataBindings.Add(New System.Windows.Forms.Binding("Text", dts, "Table.CODIVA"))
             ' The rate and coefficient are looked up by the code just bound to TextBox12, so that
             ' binding must come first.
-            dts_ = senIva.DsRecorrerDescripcion(Val(TextBox12.Text), EmpCodigo)
+            dts_ = senIva.DsRecorrerDescripcion2(Val(TextBox12.Text), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New System.Windows.Forms.Binding("Text", dts_, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New System.Windows.Forms.Binding("Text", dts_, "Table.COHEFICIENTE"))
 

@@ -128,7 +128,7 @@ Partial Public Class VentaUnif2022
 
             dtprod.Dispose()
             dtprod.Clear()
-            dtprod = Productos_Datos_DT(CodProducto, EmpCodigo, SucCodigo, tipocliente, TxtMonedaPrincipal.Tag)
+            dtprod = sentVentas.Productos_Datos_DT(CodProducto, EmpCodigo, SucCodigo, tipocliente, TxtMonedaPrincipal.Tag)
             If dtprod.Rows.Count > 0 Then
                 TxtProductoDescripcion.Text = dtprod.Rows(0)("DESPRODUCTO")
                 TxtProductoDescripcion.Tag = dtprod.Rows(0)("CODMONEDA")

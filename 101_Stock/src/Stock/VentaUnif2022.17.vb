@@ -466,7 +466,7 @@ Partial Public Class VentaUnif2022
                                  "V.ESTADO <> 5 AND V.tipoventaneta= " & Tipoventaneta & " /* AND V.tipoprecio = " & _
                                  tipoprecio & " and PRS.CODVENTAS = V.CODVENTA AND " & vbCrLf & _
                                  " ISNULL(PRS.CONANTICIPO, 0) = " & System.Math.Abs(Val(VentaAnticipo)) & "*/   AND V.CODEMPRESA = ", "", _
-                                 "", "", "", "", "", "", "", "", "", "", "", "")
+                                 "", "", "", "", "", "", "", "", "", "", "")
         ' A key of 0 means the search was cancelled or found nothing, so the form is left
         ' unchanged.
         If MdBuscador.Campo_clave_tablas <> 0 Then

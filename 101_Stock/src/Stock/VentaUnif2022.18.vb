@@ -371,9 +371,9 @@ Partial Public Class VentaUnif2022
         End If
     End Sub
     Sub CargarCliente(ByVal Van As Int64)
-        Dim sentcliente As ClienteMostrador
+        Dim sentcliente As ClienteMostrador2
         Dim sentfuncion As Funcion.Funcion
-        sentcliente = New ClienteMostrador
+        sentcliente = New ClienteMostrador2
         sentfuncion = New Funcion.Funcion
         Campo_clave_tablas = 0
         If Van = 0 Then

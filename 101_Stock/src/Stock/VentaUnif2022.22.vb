@@ -302,7 +302,7 @@ Partial Public Class VentaUnif2022
     Private Sub Txt_Presupuesto_Validated(sender As Object, e As EventArgs) Handles Txt_Presupuestos.Validated
         If Me.Txt_Presupuestos.Text = "" Then Exit Sub
         Dim preid As Long
-        preid = sentfuncion.Validar_Tabla("PRESUPUESTOS", "NUMPRESUPUESTO", "NUMPRESUPUESTO", Txt_Presupuestos.Text.Trim, EmpCodigo.ToString, True)
+        preid = sentfuncion.Validar_Tabla("CODPRESUPUESTO", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", Txt_Presupuestos.Text.Trim, EmpCodigo.ToString, True)
         ' A result of 0 means no quote has that number.
         If preid = 0 Then
             Mensaje("No existe el presupuesto")
@@ -312,7 +312,7 @@ Partial Public Class VentaUnif2022
         Else
             ' Total = taxable amount + VAT − discount, e.g. 1000 + 100 − 50 = 1050. It is then
             ' formatted through TxtMoneda.
-            Txt_Presupuestos.Tag = sentfuncion.Descripcion_Tabla("PRESUPUESTOVENTAS", "CAST(TOTALGRAVADA + TOTALIVA - TOTALDESCUENTO AS FLOAT)", "NUMPRESUPUESTO", Txt_Presupuestos.Text.Trim, EmpCodigo, True)
+            Txt_Presupuestos.Tag = sentfuncion.Descripcion_Tabla("CAST(TOTALGRAVADA + TOTALIVA - TOTALDESCUENTO AS FLOAT)", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", Txt_Presupuestos.Text.Trim, EmpCodigo, True)
             Dim tot As New TxtMoneda.TxtMoneda
             tot.TextoSQL(Txt_Presupuestos.Tag)
             Txt_Presupuestos.Tag = tot.Text
@@ -376,6 +376,8 @@ Partial Public Class VentaUnif2022
 
     Private Sub DGPresupuestos_RowsRemoved(sender As Object, e As DataGridViewRowsRemovedEventArgs) Handles DGPresupuestos.RowsRemoved
         Dim totales As Decimal = 0
+        ' Mono's grid also raises this when the form is disposed, with no quotes panel open.
+        If Panel3.Tag Is Nothing Then Exit Sub
         ' Rows removed through the grid can be deleted or detached in the table. Reading them
         ' throws, so they are skipped and only live rows are added up.
         For Each dr As DataRow In Panel3.Tag.rows

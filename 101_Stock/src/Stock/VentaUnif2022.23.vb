@@ -111,7 +111,7 @@ Partial Public Class VentaUnif2022
                             Dim trdAnula As New Task(
                                 Sub()
                                     Try
-                                        EnviarCorreoAnulacion(TxtCodventa.Text, codigoDE)
+                                        EnviarCorreoAnulacion(TxtCodventa.Text, codigoDE, VentaDE.getDatosTabla().codComprobanteSet)
                                     Catch ex As Exception
 
                                     End Try

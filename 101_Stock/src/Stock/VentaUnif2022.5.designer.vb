@@ -689,7 +689,7 @@ Partial Public Class VentaUnif2022
         Me.Txt_Presupuestos.Name = "Txt_Presupuestos"
         Me.Txt_Presupuestos.Size = New System.Drawing.Size(100, 20)
         Me.Txt_Presupuestos.TabIndex = 5
-        Me.Txt_Presupuestos.Text = "Txt_Presupuestos"
+        Me.Txt_Presupuestos.Text = ""
         '
         'TxtTotalPresupuestos
         '

@@ -23,3 +23,13 @@ CREATE TABLE VENTAS (
     CODVENTA NUMERIC(18,0) NOT NULL, CODTICKET NUMERIC(18,0)
 )
 GO
+-- The unified sales screens (VentaUnif2022, VentaUnif_Anticipo_2023_para_probar): the sale an
+-- estimate went into, and the branch a product belongs to (sold only there).
+CREATE TABLE PRESUPUESTOVENTAS (
+    CODPRESUPUESTO NUMERIC(18,0) NOT NULL, CODVENTAS NUMERIC(18,0)
+)
+GO
+CREATE TABLE PRODUCTOS (
+    CODPRODUCTO NUMERIC(18,0) NOT NULL, SUCURSALPERTENECE NUMERIC(18,0)
+)
+GO

@@ -1,0 +1,34 @@
+Namespace Stock
+''' <summary>The layout of the self-printer invoice (VentaUnif2022's CON and CRE vouchers), as the other report classes of the screens.</summary>
+Public Class impFacturaAutoimpresor
+    Inherits CrystalDecisions.CrystalReports.Engine.ReportClass
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    Public Overrides Property ResourceName() As String
+        Get
+            Return "impFacturaAutoimpresor.rpt"
+        End Get
+        Set(ByVal value As String)
+        End Set
+    End Property
+
+    Public Overrides Property NewGenerator() As Boolean
+        Get
+            Return True
+        End Get
+        Set(ByVal value As Boolean)
+        End Set
+    End Property
+
+    Public Overrides Property FullResourceName() As String
+        Get
+            Return "Stock.impFacturaAutoimpresor.rpt"
+        End Get
+        Set(ByVal value As String)
+        End Set
+    End Property
+End Class
+End Namespace
