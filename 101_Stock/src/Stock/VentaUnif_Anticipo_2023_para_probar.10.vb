@@ -22,7 +22,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         Dim DT_facturaElectronica As New DataTable
         ' The task is only created here and started below once a sale is found. If no sale row
         ' exists it never runs, and DT_Detalle stays the empty table from the line above.
-        Dim TaskFacturaElectronica As New Task(Sub() DT_Detalle = sentVentas.DTDetalle(Val(TxtCodventa.Text)))
+        Dim TaskFacturaElectronica As New Task(Sub() DT_Detalle = New SentDevolucion.Devolucion().verificarDevolucionesConAfecta(New Object() {TxtCodventa.Text}))
 
         If dtMoverVentas.Rows.Count > 0 Then
 

@@ -24,7 +24,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
             TextBox12.DataBindings.Add(New Binding("Text", DsIva, "Table.CODIVA"))
             ' Reads TextBox12.Text right after binding, so the lookup uses the code the binding
             ' has just put in the box; Val of an empty box gives 0.
-            DsIvaTotal = sentiva.DsRecorrerDescripcion(Val(TextBox12.Text), EmpCodigo)
+            DsIvaTotal = sentiva.DsRecorrerDescripcion2(Val(TextBox12.Text), EmpCodigo)
             TxtMoneda22.DataBindings.Add(New Binding("Text", DsIvaTotal, "Table.PORCENTAJEIVA"))
             TxtMoneda23.DataBindings.Add(New Binding("Text", DsIvaTotal, "Table.COHEFICIENTE"))
             ' The bindings only copy the first row's values into the boxes; clearing them keeps

@@ -777,7 +777,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
 
         If KeyAscii = 42 Then
 
-            Me.MdBuscador.Buscar_Tabla_Ultimo("VENDEDOR", "DESVENDEDOR", "CODVENDEDOR", "NUMVENDEDOR", "Vendedor", "", "", "", "", "", "", "", "", "", "", "", "", "")
+            MdBuscador.Buscar_Tabla_Ultimo("VENDEDOR", "DESVENDEDOR", "CODVENDEDOR", "NUMVENDEDOR", "Vendedor", "", "", "", "", "", "", "", "", "", "", "", "", "")
 
             If MdBuscador.Campo_clave_tablas <> 0 Then
 

@@ -205,7 +205,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         End If
     End Sub
     Sub CargarCliente(ByVal Van As Long)
-        Dim CliMostrador As New ClienteMostrador
+        Dim CliMostrador As New ClienteMostrador2
         Dim sentfuncion As New Funcion.Funcion
         MdBuscador.Campo_clave_tablas = 0
         If Van = 0 Then

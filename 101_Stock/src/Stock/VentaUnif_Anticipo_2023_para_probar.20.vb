@@ -33,8 +33,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
 
     Private Sub LinkLblFacturaDE_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLblFacturaDE.LinkClicked
         If TxtCodventa.Text <> "" Then
-            Dim objfce As New DatosFacturaDE
-            objfce.Dtventa = LinkLblFacturaDE.Tag
+            Dim objfce As New FacturacionElectronica.DatosComprobanteDE(Val(TxtCodventa.Text.Trim), FacturacionElectronica.VentaDE.getDatosTabla(), UsuCodigo, CShort(EmpCodigo), NumSistemas)
             objfce.ShowDialog()
         End If
     End Sub
@@ -360,12 +359,12 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
 
     Private Sub Txt_Presupuesto_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Txt_Presupuestos.Validated
         If Txt_Presupuestos.Text <> "" Then
-            If sentfuncion.Validar_Tabla("PRESUPUESTOS", "NUMPRESUPUESTO", "NUMPRESUPUESTO", Txt_Presupuestos.Text.Trim, EmpCodigo, True) = 0 Then
+            If sentfuncion.Validar_Tabla("CODPRESUPUESTO", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", Txt_Presupuestos.Text.Trim, EmpCodigo, True) = 0 Then
                 Mensaje("No existe el presupuesto")
                 Txt_Presupuestos.Text = ""
                 Txt_Presupuestos.Tag = Nothing
             Else
-                Txt_Presupuestos.Tag = sentfuncion.Descripcion_Tabla("PRESUPUESTOVENTAS", "CAST(TOTALGRAVADA + TOTALIVA - TOTALDESCUENTO AS FLOAT)", "NUMPRESUPUESTO", Txt_Presupuestos.Text.Trim, EmpCodigo, True)
+                Txt_Presupuestos.Tag = sentfuncion.Descripcion_Tabla("CAST(TOTALGRAVADA + TOTALIVA - TOTALDESCUENTO AS FLOAT)", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", Txt_Presupuestos.Text.Trim, EmpCodigo, True)
                 Dim g As New TxtMoneda.TxtMoneda
                 g.TextoSQL(Txt_Presupuestos.Tag)
                 Txt_Presupuestos.Tag = g.Text
@@ -433,6 +432,8 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
     Private Sub DGPresupuestos_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles DGPresupuestos.RowsRemoved
         Dim val As Decimal
         val = 0
+        ' Mono's grid also raises this when the form is disposed, with no quotes panel open.
+        If Panel3.Tag Is Nothing Then Exit Sub
         For Each r As DataRow In Panel3.Tag.rows
             Try
                 val += r.Item("TOTAL")

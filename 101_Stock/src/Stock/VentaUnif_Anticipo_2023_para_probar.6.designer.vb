@@ -612,7 +612,7 @@ Partial Class VentaUnif_Anticipo_2023_para_probar
         Me.Txt_Presupuestos.Name = "Txt_Presupuestos"
         Me.Txt_Presupuestos.Size = New System.Drawing.Size(100, 20)
         Me.Txt_Presupuestos.TabIndex = 5
-        Me.Txt_Presupuestos.Text = "Txt_Presupuestos"
+        Me.Txt_Presupuestos.Text = ""
         '
         'TxtTotalPresupuestos
         '

@@ -403,7 +403,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
                 If TxtComisionProfesional.Text.Length > 0 Then
                     DescuentaPrecioNeto()
                 End If
-                Dim cheques As String = ChequeRechazado(TxtCliente.Text,
+                Dim cheques As String = sentfuncion.ChequeRechazado(TxtCliente.Text,
                                                  CStr(EmpCodigo))
                 If cheques <> 0 Then
                     Mensajecheque()
@@ -415,7 +415,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
                     End If
                 End If
 
-                Dim chequesND As String = ChequeNodepositado(TxtCliente.Text,
+                Dim chequesND As String = sentfuncion.ChequeNodepositado(TxtCliente.Text,
                                                            CStr(EmpCodigo))
                 If chequesND <> 0 Then
                     MensajechequeND()
