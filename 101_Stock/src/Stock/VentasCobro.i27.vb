@@ -118,7 +118,7 @@ Partial Public Class VentasCobro
 
     ''' <summary>The lines' grid: line, code, description, quantity, discount, commission, price, exempt and taxed amounts.</summary>
     Private Sub MakeDataStyle()
-        EstiloGrilla(dgDetalle, "detVentas", ({"Lin", "", 25}), ({"Codigo", "Codigo", 100}),
+        EstiloGrilla(dgDetalle, "detVentas", {"Cantidad", "Precioventabruto", "Exenta", "Gravada"}, ({"Lin", "", 25}), ({"Codigo", "Codigo", 100}),
                      ({"Descripcion", "Descripción", If(WindowState = FormWindowState.Maximized, Width - 770, 200)}), ({"Cantidad", "Cantidad", 70}),
                      ({"DescuentoLinea", "Desc.(%)", 70}), ({"Porcencomi", "Comis.(%)", 70}), ({"Precioventabruto", "Precio", 80}), ({"Exenta", "Exenta", 90}),
                      ({"Gravada", "Gravada", 90}))
