@@ -196,4 +196,50 @@ Partial Public Class Ventas
         Return comando.ExecuteReader(CommandBehavior.CloseConnection)
     End Function
 
+    ''' <summary>
+    ''' The sales' members of another version that the warehouse sales screens (VentasLX and its copies)
+    ''' call on this class and that stand in SentVentasAut.Form1: one of it, made when first needed.
+    ''' </summary>
+    Private _ventasAut As SentVentasAut.Form1
+
+    Private ReadOnly Property VentasAut As SentVentasAut.Form1
+        Get
+            If _ventasAut Is Nothing Then _ventasAut = New SentVentasAut.Form1
+            Return _ventasAut
+        End Get
+    End Property
+
+    ''' <summary>The product's stock in the branch (SentVentasAut.Form1.Producto_SucursalNuevo).</summary>
+    Public Function Producto_SucursalNuevo(ByVal codigo_de_producto As String, ByVal codigo_sucursal As Long) As DataTable
+        Return VentasAut.Producto_SucursalNuevo(codigo_de_producto, codigo_sucursal)
+    End Function
+
+    ''' <summary>The customer's orders not covered by the stock (SentVentasAut.Form1.DsDetallePedidoNoCubierto).</summary>
+    Public Function DsDetallePedidoNoCubierto(ByVal codigoCliente As String, ByVal codigoSucursal As Long, ByVal codEmpresa As String) As DataTable
+        Return VentasAut.DsDetallePedidoNoCubierto(codigoCliente, codigoSucursal, codEmpresa)
+    End Function
+
+    Public Function EliminarPedidosCubiertos(ByVal detPedidosCubiertos As DataTable) As Boolean
+        Return VentasAut.EliminarPedidosCubiertos(detPedidosCubiertos)
+    End Function
+
+    Public Function EliminarPedidosNoCubiertosViejos() As Boolean
+        Return VentasAut.EliminarPedidosNoCubiertosViejos()
+    End Function
+
+    ''' <summary>The sale's lines for its delivery notes (SentVentasAut.Form1.drDetalleRemisiones18).</summary>
+    Public Function drDetalleRemisiones18(ByVal codigo_venta As Long, ByVal tipo As Long) As SqlDataReader
+        Return VentasAut.drDetalleRemisiones18(codigo_venta, tipo)
+    End Function
+
+    ''' <summary>
+    ''' The discount (%) of the promotion in force today for the product's family, line or rubro, of a sale of
+    ''' any type (SentVentasAut.Form1.Promocion asked for cash sales, then for credit ones); "0" when none.
+    ''' </summary>
+    Public Function Promocion(ByVal codfamilia As Long, ByVal codlinea As Long, ByVal codrubro As Long) As String
+        Dim promo As String = VentasAut.Promocion(codfamilia, codlinea, codrubro, 0)
+        If promo = "0" Then promo = VentasAut.Promocion(codfamilia, codlinea, codrubro, 1)
+        Return promo.Split(" "c)(0)
+    End Function
+
 End Class

@@ -10,4 +10,18 @@ Partial Public Class Transferencias
                     "@PRODUCTO", codProducto, "@SUCURSAL", codSucursal, "@DESDE", If(desde, "").Trim, "@HASTA", If(hasta, "").Trim)
     End Function
 
+    ''' <summary>
+    ''' The transfer that the warehouse sales screens (VentasLX, VentasSucursal) make on their own to bring
+    ''' into the branch of the sale what it sold beyond its stock: Insertar with the transfer's lines (each
+    ''' with its costs) and their total; the sale's lines and the last line's costs that they hand in as
+    ''' well are in those lines already. The new transfer's code, 0 when it is not stored.
+    ''' </summary>
+    Public Function InsertarAut(ByVal SucursalOrigen As Int64, ByVal SucursalDestino As Int64, ByVal TipoComprobante As Int64, ByVal NumeroComprobante As String,
+                                ByVal Fecha As String, ByVal CodMoneda As Int64, ByVal Cotizacion1 As String, ByVal Cotizacion2 As String, ByVal CodEmpresa As Int64,
+                                ByVal CodUsuario As Int64, ByVal lineasVenta As DataTable, ByVal detalles As DataTable, ByVal ip As String, ByVal importe As String,
+                                ByVal costo As String, ByVal costoPromedio As String, ByVal Observacion As String) As Int64
+        Return Insertar(SucursalOrigen, SucursalDestino, TipoComprobante, NumeroComprobante, Fecha, CodMoneda, Cotizacion1, Cotizacion2, CodEmpresa, CodUsuario, detalles, ip,
+                        importe, Observacion, "", "", "", "", "", "", ip, "")
+    End Function
+
 End Class

@@ -154,10 +154,10 @@ Partial Public Class Informes
         Return ImpfacturaautoimpresorDE(esquema, codEmpresa, desEmpresa, codSucursal, desSucursal, codVenta, canDecimales)
     End Function
 
-    ''' <summary>The same invoice for continuous paper.</summary>
+    ''' <summary>The same invoice for continuous paper (the total discount that VentasLX hands in is in the sale's data already).</summary>
     Public Function impFacturaNuevoFormatoContinuo(ByVal esquema As String, ByVal codEmpresa As Long, ByVal desEmpresa As String, ByVal codSucursal As Long,
                                                    ByVal desSucursal As String, ByVal codVenta As Long, ByVal canDecimales As Integer,
-                                                   Optional ByVal cantidadLineas As Integer = 0) As DataSet
+                                                   Optional ByVal cantidadLineas As Integer = 0, Optional ByVal totalDescuento As String = "0") As DataSet
         Return ImpfacturaautoimpresorDE(esquema, codEmpresa, desEmpresa, codSucursal, desSucursal, codVenta, canDecimales)
     End Function
 

@@ -97,6 +97,25 @@ Partial Public Class Informes
         ImprimirTicket_NUEVO(impresora, codVenta, codSucursal, cobrador, canDecimales, codEmpresa, vuelto, "", puerto, nroTimbrado, fechaValidez, timbradoDetpc, fechaValidez, texto)
     End Sub
 
+    ''' <summary>
+    ''' The ticket of what a sale of the warehouse sales screen (VentasLX) sold beyond the stock: the sale's
+    ''' number, date and customer, and a line for each product whose quantity was authorized without stock
+    ''' (VENTASDETALLE.CANTIDADAUTORIZADA), with that quantity and the one sold, laid out as the tinting
+    ''' order's ticket (Reportes.infPresupuestonuevo) lays a document out.
+    ''' </summary>
+    Public Sub ImprimirTicketStockNegativo(ByVal impresora As String, ByVal codVenta As String)
+        Dim cabecera As String = "SELECT RTRIM(E.DESEMPRESA) AS Campo1, RTRIM(S.DESSUCURSAL) AS Campo2, RTRIM(V.NUMVENTA) AS Campo3, CONVERT(VARCHAR(10), V.FECHAVENTA, 103) AS Campo4, " &
+            "LTRIM(RTRIM(ISNULL(C.APELLIDO, '')) + ' ' + RTRIM(ISNULL(C.NOMBRE, ''))) AS Campo5, '' AS Campo6, '' AS Campo7, '' AS Campo8, 'STOCK NEGATIVO' AS Campo9, " &
+            "0 AS Numero1, 0 AS Numero2, 0 AS Numero3, 0 AS Numero4, 0 AS Numero5 FROM VENTAS V LEFT JOIN EMPRESA E ON E.CODEMPRESA = V.CODEMPRESA " &
+            "LEFT JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL LEFT JOIN CLIENTES C ON C.CODCLIENTE = V.CODCLIENTE WHERE V.CODVENTA = @CODIGO"
+        Dim detalle As String = "SELECT RTRIM(P.CODIGOBARRA) AS Campo1, RTRIM(P.DESPRODUCTO) AS Campo2, D.CANTIDADAUTORIZADA AS Numero1, D.CANTIDADVENTA AS Numero2, 0 AS Numero3, 0 AS Numero4 " &
+            "FROM VENTASDETALLE D INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE D.CODVENTA = @CODIGO AND ISNULL(D.CANTIDADAUTORIZADA, 0) > 0 ORDER BY D.LINEANUMERO"
+        Dim reporte As New Reportes.infPresupuestonuevo
+        reporte.SetDataSource(Comprobante(Esquema(), cabecera, detalle, 0, "", "", CLng(Val(codVenta)), 0))
+        reporte.PrintOptions.PrinterName = impresora
+        reporte.PrintToPrinter(1, False, 0, 0)
+    End Sub
+
     ''' <summary>The cash sale screen's electronic ticket: the same ticket, which prints the document's CDC.</summary>
     Public Sub ImprimirBoletaVentaElectronica(ByVal impresora As String, ByVal codVenta As Long, ByVal codSucursal As Long, ByVal canDecimales As Integer,
                                               ByVal codEmpresa As Long, ByVal texto As String)
