@@ -234,7 +234,7 @@ namespace Stock
                     // Si aun no existe configurada continua el ingreso
                     if (Interaction.MsgBox("Ingrese un nombre de impresora... Seleccione OK para imprimir", (MsgBoxStyle)((long)MsgBoxStyle.OkCancel + (long)MsgBoxStyle.Critical), "Impresión de Comprobante") == MsgBoxResult.Ok)
                     {
-                        Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Convert.ToString("CODSUCURSAL = " + TextBox17.Tag + " AND CODCOMPROBANTE = " + TextBox3.Tag + " AND IP"), Principal.IpMaquina, Principal.EmpCodigo);
+                        Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Convert.ToString("CODSUCURSAL = " + TextBox17.Tag + " AND CODCOMPROBANTE = " + TextBox3.Tag + " AND IP"), Principal.IpMaquina, Conversions.ToString(Principal.EmpCodigo));
                         var pd = new System.Drawing.Printing.PrintDocument();
                         pd.PrinterSettings.PrinterName = Principal.nomImpresora; // Name of the Printer
                                                                                  // Validamos que la impresora especificada sea válida
@@ -267,7 +267,7 @@ namespace Stock
                     if (String.Compare(TipoImpresion, "Ticket", false) == 0)
                     {
                         // Si es Boleta de Venta normal Imprime
-                        Principal.informe.ImprimirBoletaVenta(Principal.nomImpresora, Convert.ToInt64(Conversion.Val(TextBox1.Text)), Principal.SucCodigo, Principal.DesCobrador, canDecimales, Principal.EmpCodigo, "0", Principal.PuertoTicket ,Principal.NroTimbrado, Principal.FechaValidez," ","");
+                        Principal.informe.ImprimirBoletaVenta(Principal.nomImpresora, Convert.ToInt64(Conversion.Val(TextBox1.Text)), Principal.SucCodigo, Principal.DesCobrador, canDecimales, Principal.EmpCodigo, "0", Principal.puertoTicket ,Principal.NroTimbrado, Principal.FechaValidez," ","");
                         contImpresion += 1L;
                     }
                     else if (String.Compare(TipoImpresion, "Factura", false) == 0)
@@ -314,7 +314,7 @@ namespace Stock
                     // Si aun no existe configurada continua el ingreso
                     if (Interaction.MsgBox("Ingrese un nombre de impresora... Seleccione OK para imprimir", (MsgBoxStyle)((long)MsgBoxStyle.OkCancel + (long)MsgBoxStyle.Critical), "Impresión de Comprobante") == MsgBoxResult.Ok)
                     {
-                        Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Convert.ToString("CODSUCURSAL = " + TextBox17.Tag + " AND CODCOMPROBANTE = " + TextBox3.Tag + " AND IP"), Principal.IpMaquina, Principal.EmpCodigo);
+                        Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Convert.ToString("CODSUCURSAL = " + TextBox17.Tag + " AND CODCOMPROBANTE = " + TextBox3.Tag + " AND IP"), Principal.IpMaquina, Conversions.ToString(Principal.EmpCodigo));
                         var pd = new System.Drawing.Printing.PrintDocument();
                         pd.PrinterSettings.PrinterName = Principal.nomImpresora; // Name of the Printer
                                                                                  // Validamos que la impresora especificada sea válida
@@ -393,7 +393,7 @@ namespace Stock
 
                         // Decimals come from Principal.CANDECIMALESIMPORTE here, not from
                         // canDecimales as in the ticket print above.
-                        Principal.informe.ImprimirBoletaGiros(Principal.nomImpresora, Convert.ToInt64(Conversion.Val(TextBox1.Text)), Principal.SucCodigo, Principal.DesCobrador, Conversions.ToInteger(Principal.CANDECIMALESIMPORTE), Principal.EmpCodigo, "0", Principal.PuertoTicket, Principal.NroTimbrado, Principal.FechaValidez,"", remNroRemesa, remNroDocumento, remNombreRemitente, remDireccion, girNroReferencia, girNombreBeneficiario, girCedBeneficiario, girBancoCobro, TextBox18.Text, "");                                                    
+                        Principal.informe.ImprimirBoletaGiros(Principal.nomImpresora, Convert.ToInt64(Conversion.Val(TextBox1.Text)), Principal.SucCodigo, Principal.DesCobrador, Conversions.ToInteger(Principal.CANDECIMALESIMPORTE), Principal.EmpCodigo, "0", Principal.puertoTicket, Principal.NroTimbrado, Principal.FechaValidez,"", remNroRemesa, remNroDocumento, remNombreRemitente, remDireccion, girNroReferencia, girNombreBeneficiario, girCedBeneficiario, girBancoCobro, TextBox18.Text, "");                                                    
                     }
                     else if (String.Compare(TipoImpresion, "Factura", false) == 0)
                         // Si es Boleta de Venta normal Imprime
@@ -424,7 +424,7 @@ namespace Stock
                     // Si aun no existe configurada continua el ingreso
                     if (Interaction.MsgBox("Ingrese un nombre de impresora... Seleccione OK para imprimir", (MsgBoxStyle)((long)MsgBoxStyle.OkCancel + (long)MsgBoxStyle.Critical), "Impresión de Comprobante") == MsgBoxResult.Ok)
                     {
-                        Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Convert.ToString("CODSUCURSAL = " + TextBox17.Tag + " AND CODCOMPROBANTE = " + TextBox3.Tag + " AND IP"), Principal.IpMaquina, Principal.EmpCodigo);
+                        Principal.nomImpresora = Principal.funcion.Descripcion_Tabla("IMPRESORA", "DETPC", Convert.ToString("CODSUCURSAL = " + TextBox17.Tag + " AND CODCOMPROBANTE = " + TextBox3.Tag + " AND IP"), Principal.IpMaquina, Conversions.ToString(Principal.EmpCodigo));
                         var pd = new System.Drawing.Printing.PrintDocument();
                         pd.PrinterSettings.PrinterName = Principal.nomImpresora; // Name of the Printer
                                                                                  // Validamos que la impresora especificada sea válida
@@ -478,7 +478,7 @@ namespace Stock
                             return;
                         }
                         
-                        Principal.informe.ImprimirBoletaGirosRecibo(Principal.nomImpresora, Convert.ToInt64(Conversion.Val(TextBox1.Text)), Principal.SucCodigo, Principal.DesCobrador, Conversions.ToInteger(Principal.CANDECIMALESIMPORTE), Principal.EmpCodigo, "0", Principal.PuertoTicket, Principal.NroTimbrado, Principal.FechaValidez,"", girNroReferencia, girNombreBeneficiario, girCedBeneficiario, girBancoCobro, TextBox18.Text, "");                                                     
+                        Principal.informe.ImprimirBoletaGirosRecibo(Principal.nomImpresora, Convert.ToInt64(Conversion.Val(TextBox1.Text)), Principal.SucCodigo, Principal.DesCobrador, Conversions.ToInteger(Principal.CANDECIMALESIMPORTE), Principal.EmpCodigo, "0", Principal.puertoTicket, Principal.NroTimbrado, Principal.FechaValidez,"", girNroReferencia, girNombreBeneficiario, girCedBeneficiario, girBancoCobro, TextBox18.Text, "");                                                     
                     }
                     else if (String.Compare(TipoImpresion, "Factura", false) == 0)
                         // Si es Boleta de Venta normal Imprime
