@@ -42,9 +42,9 @@ Partial Public Class VentasFarmaciaManuales
     Dim vuelto As String
     Dim banimpreso As Integer
     Dim myDataSet2
-    Dim detVentas As System.Data.DataTable
-    Dim detCobranza As System.Data.DataTable
-    Dim detAjustes As System.Data.DataTable
+    Dim detVentas As New System.Data.DataTable("detVentas")
+    Dim detCobranza As New System.Data.DataTable("detCobranza")
+    Dim detAjustes As New System.Data.DataTable("detAjustes")
     Dim detPrecio As System.Data.DataTable
     Dim detRemision As DataTable
     Dim detallePedido As System.Data.DataTable

@@ -45,8 +45,11 @@ Partial Public Class VentasManual
         Botones(Me, False)
     End Sub
 
+    ''' <summary>The sale's lines, and the social supports they take up (apoyos, by CodApoyo).</summary>
     Private Sub MakeTable()
         detVentas = LineasVentaFarmacia()
+        apoyos = New DataTable("apoyos")
+        apoyos.Columns.Add("CodApoyo", GetType(Long))
     End Sub
 
     Private Sub MakeTableAjuste()

@@ -41,9 +41,9 @@ Partial Public Class VentasManual
     Dim dtDeposito As DataTable
     Dim vuelto As String
     Dim banimpreso As Integer
-    Dim detVentas As DataTable
-    Dim detCobranza As DataTable
-    Dim detAjustes As DataTable
+    Dim detVentas As New DataTable("detVentas")
+    Dim detCobranza As New DataTable("detCobranza")
+    Dim detAjustes As New DataTable("detAjustes")
     Dim detPrecio As DataTable
     Dim detRemision As DataTable
     Dim detallePedido As DataTable
