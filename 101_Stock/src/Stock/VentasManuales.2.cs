@@ -50,7 +50,7 @@ namespace Stock
 					return;
 				}
 				//Para buscar la fecha de validez segun el comprobante y el vendedor
-				validez = Principal.funcion.Descripcion_Tabla("convert(varchar,ISNULL(FECHAVALIDEZ,''),103)", "RANGOVENDEDOR", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(" CODCOMPROBANTE = ", TextBox3.Tag), " AND CODVENDEDOR")), Conversions.ToString(TextBox7.Tag), Principal.EmpCodigo);
+				validez = Principal.funcion.Descripcion_Tabla("convert(varchar,ISNULL(FECHAVALIDEZ,''),103)", "RANGOVENDEDOR", Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(" CODCOMPROBANTE = ", TextBox3.Tag), " AND CODVENDEDOR")), Conversions.ToString(TextBox7.Tag), Conversions.ToString(Principal.EmpCodigo));
 				if (Operators.CompareString(validez, "0", false) != 0)
 				{
 					Principal.FechaValidez = Conversions.ToString(Conversions.ToDate(validez));
@@ -203,7 +203,7 @@ namespace Stock
 						if (Operators.CompareString(cmdGrabar.Text, "&GrabarMod.", false) != 0)
 						{
 							string VarEsTroll = "";
-							VarEsTroll = Principal.funcion.Descripcion_Tabla("NUMVENTATIMBRADO", "VENTAS", "CODVENTA", TextBox1.Text, Principal.EmpCodigo);
+							VarEsTroll = Principal.funcion.Descripcion_Tabla("NUMVENTATIMBRADO", "VENTAS", "CODVENTA", TextBox1.Text, Conversions.ToString(Principal.EmpCodigo));
 							if (Operators.CompareString(VarEsTroll, NumeroSugerido, false) != 0)
 								Mensajes("Registro grabado correctamente con Número " + VarEsTroll);
 							else
@@ -214,7 +214,7 @@ namespace Stock
 						else
 						{
 							string VarEsTroll = "";
-							VarEsTroll = Principal.funcion.Descripcion_Tabla("NUMVENTATIMBRADO", "VENTAS", "CODVENTA", TextBox1.Text, Principal.EmpCodigo);
+							VarEsTroll = Principal.funcion.Descripcion_Tabla("NUMVENTATIMBRADO", "VENTAS", "CODVENTA", TextBox1.Text, Conversions.ToString(Principal.EmpCodigo));
 							if (Operators.CompareString(VarEsTroll, NumeroSugerido, false) != 0)
 								Mensajes("Registro modificado correctamente con Número " + VarEsTroll);
 							else
@@ -226,7 +226,7 @@ namespace Stock
 				}
 				// MODIFICAR
 				if (Operators.CompareString(cmdGrabar.Text, "&GrabarMod.", false) == 0)
-					if (sentVentas.MODIFICAR(Conversions.ToLong(TextBox1.Text), Principal.UsuCodigo, Principal.EmpCodigo, Conversions.ToInteger(TextBox17.Tag), detCobranza, ref dtFormaCobro, ref dtCheque, dtTarjeta, dtNotaCredito, TextBox13.Text, Conversions.ToInteger(TextBox3.Tag), Label61.Text, Conversions.ToDate(Fecha1.FechaCadena), TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, Conversions.ToLong(TextBox6.Tag), Conversions.ToString(vuelto), Principal.NumCaja) == -1L)
+					if (sentVentas.Modificar(Conversions.ToLong(TextBox1.Text), Principal.UsuCodigo, Principal.EmpCodigo, Conversions.ToInteger(TextBox17.Tag), detCobranza, ref dtFormaCobro, ref dtCheque, dtTarjeta, dtNotaCredito, TextBox13.Text, Conversions.ToInteger(TextBox3.Tag), Label61.Text, Conversions.ToDate(Fecha1.FechaCadena), TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, Conversions.ToLong(TextBox6.Tag), Conversions.ToString(vuelto), Principal.NumCaja) == -1L)
 					{
 
 						WinPopup.WinPopup iu = null;
@@ -296,7 +296,7 @@ namespace Stock
 
 				if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(Tag, 10, false)))
 				{
-					Label86.Text = Principal.funcion.Descripcion_Tabla("NUMVENTATIMBRADO", "VENTAS", "CODVENTA", TextBox1.Text, Principal.EmpCodigo);
+					Label86.Text = Principal.funcion.Descripcion_Tabla("NUMVENTATIMBRADO", "VENTAS", "CODVENTA", TextBox1.Text, Conversions.ToString(Principal.EmpCodigo));
 					Panel12.Visible = true;
 					cmdAceptarGrabacion.Focus();
 				}
@@ -313,7 +313,7 @@ namespace Stock
 			try
 			{
 				var codcomprobante = Conversions.ToString(Principal.funcion.codcomprobante(Conversions.ToInteger(COMPROBANTE)));
-				IMPRESORA = Principal.funcion.ExecuteScalar("SELECT IMPRESORA FROM DETPC WHERE CODCOMPROBANTE = " + codcomprobante);
+				IMPRESORA = Conversions.ToString(Principal.funcion.ExecuteScalar("SELECT IMPRESORA FROM DETPC WHERE CODCOMPROBANTE = " + codcomprobante));
 			}
 			catch (Exception ex)
 			{
@@ -398,7 +398,7 @@ namespace Stock
 			else if (Interaction.MsgBox("¿Desea eliminar el Comprobante?", MsgBoxStyle.YesNo | MsgBoxStyle.Question, "Ventas") == MsgBoxResult.Yes)
 			{
 				if (Principal.funcion.Validar_Tabla("ESTADO", "VENTAS", "CODVENTA", Conversions.ToString(Conversion.Val(TextBox1.Text)), Conversions.ToString(Principal.EmpCodigo)) == 0L)
-					if (sentVentas.eliminar(checked((long)Math.Round(Conversion.Val(TextBox1.Text))), Conversions.ToLong(TextBox17.Tag), detVentas, detCobranza, Principal.EmpCodigo, Conversions.ToLong(TextBox6.Tag), TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TextBox4.Text, Conversions.ToLong(TextBox3.Tag), Principal.UsuCodigo, Fecha1.FechaCadena, TxtMoneda12.TxtMonedaBase, Conversions.ToLong(TextBox2.Tag)))
+					if (sentVentas.eliminar(checked((long)Math.Round(Conversion.Val(TextBox1.Text))), Conversions.ToLong(TextBox17.Tag), detVentas, detCobranza, Principal.EmpCodigo, Conversions.ToLong(TextBox6.Tag), TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TextBox4.Text, Conversions.ToLong(TextBox3.Tag), Principal.UsuCodigo, Fecha1.FechaCadena, TxtMoneda12.TxtMonedaBase, Conversions.ToLong(TextBox2.Tag), 0L, null))
 					{
 						Mensajes("Registro eliminado correctamente");
 						limpiar();
@@ -412,7 +412,7 @@ namespace Stock
 					}
 
 				if (Principal.funcion.Validar_Tabla("ESTADO", "VENTAS", "CODVENTA", Conversions.ToString(Conversion.Val(TextBox1.Text)), Conversions.ToString(Principal.EmpCodigo)) == 1L)
-					if (sentVentas.eliminarAnulado(checked((long)Math.Round(Conversion.Val(TextBox1.Text))), Conversions.ToLong(TextBox17.Tag), detVentas, detCobranza, Principal.EmpCodigo, Conversions.ToLong(TextBox6.Tag), TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TextBox4.Text, Conversions.ToLong(TextBox3.Tag), Principal.UsuCodigo, Fecha1.FechaCadena, TxtMoneda12.TxtMonedaBase, Conversions.ToLong(TextBox2.Tag)))
+					if (sentVentas.eliminar(checked((long)Math.Round(Conversion.Val(TextBox1.Text))), Conversions.ToLong(TextBox17.Tag), detVentas, detCobranza, Principal.EmpCodigo, Conversions.ToLong(TextBox6.Tag), TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TextBox4.Text, Conversions.ToLong(TextBox3.Tag), Principal.UsuCodigo, Fecha1.FechaCadena, TxtMoneda12.TxtMonedaBase, Conversions.ToLong(TextBox2.Tag), 1L, null))
 					{
 						Mensajes("Registro eliminado correctamente");
 						limpiar();
@@ -471,7 +471,7 @@ namespace Stock
 			if (CargarDatos)
 			{
 				dtCodigo.Rows.Clear();
-				dtCodigo = sentVentas.DsRecorrerCodigo(Principal.EmpCodigo, where);
+				dtCodigo = sentVentas.DsRecorrerCodigo(Principal.EmpCodigo, where).Tables[0];
 				AsignarDataBinds();
 				CargarDatos = false;
 			}
