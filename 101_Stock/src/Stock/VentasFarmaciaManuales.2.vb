@@ -648,7 +648,7 @@ Partial Public Class VentasFarmaciaManuales
         Me.txtNumSucursal.Name = "txtNumSucursal"
         Me.txtNumSucursal.Size = New System.Drawing.Size(96, 20)
         Me.txtNumSucursal.TabIndex = 0
-        Me.txtNumSucursal.Text = "txtNumSucursal"
+        Me.txtNumSucursal.Text = ""
         '
         'Label32
         '

@@ -17,22 +17,18 @@ Imports Reportes.SentFunciones
 Namespace Stock
 Partial Public Class VentasFarmaciaManuales
     Inherits System.Windows.Forms.Form
-    ''' <summary>
-    ''' None of these helpers is created with New here, so each stays Nothing until assigned, and a
-    ''' call through one before then throws NullReferenceException.
-    ''' </summary>
-    Dim sentFuncion As Funcion.Funcion
-    Dim sentfuncion2 As Funcion.Cadenas
+    Dim sentFuncion As New Funcion.Funcion
+    Dim sentfuncion2 As New Funcion.Cadenas
     ''' <summary>
     ''' VB names are case-insensitive, so in expressions inside this class sentVentas, sentIva,
     ''' SentSaldoCliente and sentautorizacion refer to these fields and hide the namespaces spelled
     ''' the same way. Reach a namespace member through Global.
     ''' </summary>
-    Dim sentVentas As SentVentas.Ventas
-    Dim sentIva As SentIva.IVA
-    Dim SentSaldoCliente As SentSaldoCliente.SaldoCliente
-    Dim sentautorizacion As SentAutorizacion.Autorizacion
-    Dim sentdetpc As SentRangoComprobanteDetalle.SentRangoComprobanteDetalle
+    Dim sentVentas As New SentVentas.Ventas
+    Dim sentIva As New SentIva.IVA
+    Dim SentSaldoCliente As New SentSaldoCliente.SaldoCliente
+    Dim sentautorizacion As New SentAutorizacion.Autorizacion
+    Dim sentdetpc As New SentRangoComprobanteDetalle.SentRangoComprobanteDetalle
 #Region "Variables Locales"
 
     ''' <summary>

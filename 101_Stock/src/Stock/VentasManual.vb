@@ -15,8 +15,8 @@ Namespace Stock
 Partial Public Class VentasManual
     Inherits System.Windows.Forms.Form
 
-    Dim sentFuncion As Funcion.Funcion
-    Dim sentfuncion2 As Funcion.Cadenas
+    Dim sentFuncion As New Funcion.Funcion
+    Dim sentfuncion2 As New Funcion.Cadenas
 
 
     ''' <summary>
@@ -24,11 +24,11 @@ Partial Public Class VentasManual
     ''' SentVentas namespace. Reach the namespace with Global.SentVentas. The same holds for
     ''' sentIva, SentSaldoCliente and sentautorizacion below.
     ''' </summary>
-    Dim sentVentas As SentVentas.Ventas
-    Dim sentIva As SentIva.IVA
-    Dim SentSaldoCliente As SentSaldoCliente.SaldoCliente
-    Dim sentautorizacion As SentAutorizacion.Autorizacion
-    Dim sentdetpc As SentRangoComprobanteDetalle.SentRangoComprobanteDetalle
+    Dim sentVentas As New SentVentas.Ventas
+    Dim sentIva As New SentIva.IVA
+    Dim SentSaldoCliente As New SentSaldoCliente.SaldoCliente
+    Dim sentautorizacion As New SentAutorizacion.Autorizacion
+    Dim sentdetpc As New SentRangoComprobanteDetalle.SentRangoComprobanteDetalle
     ''' <summary>
     ''' Reference fields such as these tables stay Nothing until assigned, so reading Rows or
     ''' Columns before that throws NullReferenceException.
