@@ -161,11 +161,6 @@ Partial Public Class Ventas
                     "@NUMTICKET", nroTicket, "@FECHA", fecha, "@HORA", hora, "@EMPRESA", codEmpresa, "@SUCURSAL", Val(codSucursalPertenece & "")).Tables(0)
     End Function
 
-    ''' <summary>The product's prices of the company (the branch does not narrow them), as the net sales screen asks.</summary>
-    Public Function Producto_Precio(ByVal codigo_de_producto As Long, ByVal codigo_empresa As Long) As DataSet
-        Return Producto_Precio(codigo_de_producto, codigo_empresa, 0)
-    End Function
-
     ''' <summary>Deletes the sale as the full eliminar does, recorded under the user given.</summary>
     Public Function eliminar(ByVal cod_venta As Long, ByVal codigo_sucursal As Long, ByVal detalles As DataTable, ByVal detcobranza As DataTable, ByVal codUsuario As Long) As Boolean
         Dim v As DataRow = Cabecera(cod_venta)

@@ -16,7 +16,7 @@ Partial Public Class DevolucionNeta
         Dim i, fase As Integer
         Dim precio, precioProducto, cotizacionVenta, cotizacionCompra, cotizacionMoneda As Decimal
         Dim ds As DataSet
-        ds = sentVentas.Producto_Precio(codigo, EmpCodigo, CLng(Val(TextBox11.Tag)))
+        ds = sentVentas.PreciosProducto(codigo, EmpCodigo).DataSet
         detPrecio = ds.Tables("Table")
 
         precio = 0

@@ -278,7 +278,7 @@ Partial Public Class DevolucionTORVELIX
         Dim Cotizacion2 As Decimal
         Dim Precio As Decimal
 
-        detPrecio = sentVentas.Producto_Precio(CodProducto, EmpCodigo, CodSucursal).Tables("Table")
+        detPrecio = sentVentas.PreciosProducto(CodProducto, EmpCodigo)
 
         fila = 0
         Precio = 0.0

@@ -322,7 +322,7 @@ Partial Public Class Devolucion_Telveza
         Dim dsprecio As DataSet
         Dim precio, cotmoneda As Decimal
 
-        dsprecio = sentVentas.Producto_Precio(codigo, EmpCodigo, SucCodigo)
+        dsprecio = sentVentas.PreciosProducto(codigo, EmpCodigo).DataSet
         detPrecio = dsprecio.Tables("Table")
 
         For a = 1 To 5

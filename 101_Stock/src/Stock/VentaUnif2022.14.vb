@@ -272,7 +272,7 @@ Partial Public Class VentaUnif2022
     Public Sub SugerirPrecioNuevo(ByVal codigo As Long)
         Dim i, l As Integer, sigprioridad As Decimal, precioNuevo As DataSet
         Dim precioventa, cotizacion, moni As Decimal, MyCodMoneda As Long
-        precioNuevo = sentVentas.Producto_Precio(codigo, EmpCodigo)
+        precioNuevo = sentVentas.PreciosProducto(codigo, EmpCodigo).DataSet
         detPrecio = precioNuevo.Tables("Table")
         sigprioridad = 0
         l = 1

@@ -21,7 +21,7 @@ Partial Public Class VentaUnif2022
         Dim ds As DataSet
         Dim fila As Integer
         Dim prioridad As Integer
-        ds = sentVentas.Producto_Precio(codigo, Principal.EmpCodigo)
+        ds = sentVentas.PreciosProducto(codigo, Principal.EmpCodigo).DataSet
         detPrecio = ds.Tables("Table")
         prioridad = 1
         ' Passes go from the most specific match (client type, main currency and the priority in

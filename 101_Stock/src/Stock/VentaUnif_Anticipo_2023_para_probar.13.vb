@@ -339,7 +339,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         Dim ContLoopDetPrecio As Integer
         Dim x As Integer
 
-        Dim DsLgDetPrecio As DataSet = sentVentas.Producto_Precio(codigo, EmpCodigo)
+        Dim DsLgDetPrecio As DataSet = sentVentas.PreciosProducto(codigo, EmpCodigo).DataSet
         'Llevamos la Grilla del Detalle de Precio al DataTable
         detPrecio = DsLgDetPrecio.Tables("Table")
 

@@ -528,7 +528,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
 
     End Sub
     Public Sub SugerirPrecio(ByVal codigo As Long)
-        Dim ds As DataSet = sentVentas.Producto_Precio(codigo, Principal.EmpCodigo)
+        Dim ds As DataSet = sentVentas.PreciosProducto(codigo, Principal.EmpCodigo).DataSet
         Me.detPrecio = ds.Tables("Table")
         Dim fila As Integer
         Dim PrioridadPago As Integer

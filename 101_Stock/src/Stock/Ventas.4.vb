@@ -34,7 +34,7 @@ Public Sub SugerirPrecio(ByVal codigo As Long, ByVal CODIGO_LISTA As Long)
         Dim dsSugerirPrecio As DataSet
         Dim CODIGO_LISTAAUX As Long
         CODIGO_LISTAAUX = CODIGO_LISTA
-        dsSugerirPrecio = sentVentas.Producto_Precio(codigo, EmpCodigo, SucCodigo)
+        dsSugerirPrecio = sentVentas.PreciosProducto(codigo, EmpCodigo).DataSet
         detPrecio = dsSugerirPrecio.Tables("Table")
         precioventa = 0
         ' Five passes from strictest to loosest match. Setting ll = 5 ends the search after the

@@ -304,7 +304,7 @@ Partial Public Class VentasFarmacia
 
         Dim codlista, codigomoneda As Long
         codlista = CODIGO_LISTA
-        ds = sentVentas.Producto_Precio(codigo, EmpCodigo, SucCodigo)
+        ds = sentVentas.PreciosProducto(codigo, EmpCodigo).DataSet
         detPrecio = ds.Tables("Table")
         pasoprecio = 0
         j = 1

@@ -439,7 +439,7 @@ Partial Public Class VentasFarmaciaManuales
         codigo_lista_precio = CODIGO_LISTA
         Dim dsVenta As DataSet
 
-        dsVenta = SentVentas.Producto_Precio(codigo, EmpCodigo, SucCodigo)
+        dsVenta = SentVentas.PreciosProducto(codigo, EmpCodigo).DataSet
 
         detPrecio = dsVenta.Tables("Table")
         precio_venta = 0

@@ -591,7 +591,7 @@ Partial Public Class VentasManual
         Dim codLista As Long = CODIGO_LISTA
         Dim ds As DataSet
 
-        ds = sentVentas.Producto_Precio(codigo, Principal.EmpCodigo, Principal.SucCodigo)
+        ds = sentVentas.PreciosProducto(codigo, Principal.EmpCodigo).DataSet
 
         detPrecio = ds.Tables("Table")
 

@@ -15,7 +15,7 @@ Partial Public Class VentasNetas
         Dim monto As Decimal, monto1 As Decimal, monto2 As Decimal, preciosugerido As Decimal
         Dim ds As DataSet
         Dim Varmoneda As Long
-        ds = sentVentas.Producto_Precio(codigo, EmpCodigo)
+        ds = sentVentas.PreciosProducto(codigo, EmpCodigo).DataSet
         detPrecio = ds.Tables("Table")
         preciosugerido = 0
         porcentaje = 1

@@ -134,7 +134,7 @@ Partial Public Class VentasTigre
         Dim i, j As Integer
         Dim preciosug, auxprecio As Decimal
         Dim precmoneda As Long
-        Dim dsdet As DataSet = sentVentas.Producto_Precio(codigo, Principal.EmpCodigo)
+        Dim dsdet As DataSet = sentVentas.PreciosProducto(codigo, Principal.EmpCodigo).DataSet
         detPrecio = dsdet.Tables("Table")
         preciosug = 0
         j = 1

@@ -249,7 +249,7 @@ Namespace Stock
         Public Function SugerirPrecio(ByVal CodProducto As Long, ByVal CodSucursal As Long, ByVal CodPrioridad As Long) As Decimal
             Dim CodMoneda As Long
             Dim i As Integer
-            detPrecio = sentVentas.Producto_Precio(CodProducto, EmpCodigo, 0).Tables(0)
+            detPrecio = sentVentas.PreciosProducto(CodProducto, EmpCodigo)
 
             SugerirPrecio = 0
             Dim im As Decimal
