@@ -418,7 +418,7 @@ Partial Public Class ReposicionNuevo
 
     End Sub
 
-    Private Sub TextBox4_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox4_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox4.KeyDown
         Select Case e.KeyCode
             Case Keys.Down  'Fecha para abajo
                 Fecha1.Focus()

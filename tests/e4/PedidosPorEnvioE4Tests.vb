@@ -1,0 +1,42 @@
+Imports System.Data.SqlClient
+Imports Stock
+Imports Xunit
+
+''' <summary>Informes > Norvodor Movil > Pedidos por Envío: Mostrar counts again what Limpiar left blank.</summary>
+<CollectionDefinition("PedidosPorEnvioE4")>
+Public Class PedidosPorEnvioE4Collection
+    Implements ICollectionFixture(Of SqlServerFixture)
+End Class
+
+<Collection("PedidosPorEnvioE4")>
+Public Class PedidosPorEnvioE4Tests
+
+    Private ReadOnly servidor As SqlServerFixture
+
+    Public Sub New(ByVal servidor As SqlServerFixture)
+        Me.servidor = servidor
+    End Sub
+
+    <Fact>
+    Public Sub Mostrar_CuentaDeNuevoLosPedidosEnviadosHoy()
+        Using cnn As New SqlConnection(servidor.ConnectionString)
+            cnn.Open()
+            Dim cmd As New SqlCommand("INSERT INTO VENDEDOR (CODVENDEDOR, CODEMPRESA, NUMVENDEDOR, DESVENDEDOR) VALUES (9401, 1, '9401', 'MOVIL'); " &
+                "INSERT INTO PRESUPUESTOVENTAS (CODPRESUPUESTO, CODEMPRESA, CODCLIENTE, CODVENDEDOR, FECHAPRESUPUESTO, FECHAENVIO, FECGRA, GPS_LATITUD, TOTALEXENTA, TOTALGRAVADA, TOTALIVA, TOTALDESCUENTO) " &
+                "VALUES (9401, 1, 1, 9401, @hoy, @hoy, @hoy, '-25.28', 0, 1000, 100, 0)", cnn)
+            cmd.Parameters.AddWithValue("@hoy", Date.Today)
+            cmd.ExecuteNonQuery()
+        End Using
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim f = CType(Sesion.Pulsar("PedidosPorEnvíoToolStripMenuItem"), frmPedidosPorEnvio)
+            f.btnLimpiar.PerformClick()
+            Assert.Equal("", f.lblCantidad.Text)
+            f.btnMostrar.PerformClick()
+            Assert.Equal("1", f.lblCantidad.Text)
+            Assert.Equal("1.100", f.lblTotal.Text)
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
+End Class
