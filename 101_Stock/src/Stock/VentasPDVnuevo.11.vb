@@ -278,7 +278,7 @@ Partial Public Class VentasPDVnuevo
 
         cadena = cadena + "\DsInforme.xsd"
 
-        rpt.SetDataSource(obj.impFacturaNuevoFormatoContinuo_NUEVO_2(cadena,  _
+        rpt.SetDataSource(obj.impFacturaNuevoFormatoContinuo_NUEVO(cadena,  _
                           Principal.EmpCodigo, Principal.SucCodigo, TextBox1.Text, canDecimales, cantidadLineas))
 
         rpt.PrintOptions.PrinterName = nomImpresora

@@ -578,7 +578,7 @@ Partial Public Class VentasPDVnuevo
         ' 1 is DialogResult.OK. The Validated handler is called directly so the chosen client is
         ' loaded as if typed.
         If f3.DialogResult = 1 Then
-            Me.TextBox2.Text = f3.GUARDADO
+            Me.TextBox2.Text = f3.TextBox2.Text.Trim
             Me.TextBox2_Validated(Me, Nothing)
         Else
             Me.TextBox2.Focus()

@@ -208,7 +208,7 @@ Partial Public Class VentasPDVnuevo
         Campo_clave_tablas = 0
         espedido = True
         ' Only orders with ESTADO = 1 and no DIRENVIO are offered.
-        Buscar_Tabla("PRESUPUESTOVENTAS PV " & _
+        MdBuscador.Buscar_Tabla("PRESUPUESTOVENTAS PV " & _
         "INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = PV.CODCOMPROBANTE " & _
         "INNER JOIN VENDEDOR V ON V.CODVENDEDOR = PV.CODVENDEDOR " & _
         "INNER JOIN CLIENTES CL ON CL.CODCLIENTE = PV.CODCLIENTE", _

@@ -210,7 +210,7 @@ Partial Public Class VentasPDVnuevo
                                                 TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TxtMoneda7.Tag, TxtMoneda8.Tag, TxtMoneda11.Tag, TxtMoneda10.TxtMonedaBase, 0, TextBox7.Tag, Estado, _
                                                 TextBox11.Text, detVentas, detCobranza, TextBox13.Text, IpMaquina, tipoprecio, TextBox18.Text, IpMaquina2, codcompro, TxtMoneda27.TxtMonedaBase, _
                                                 TextBox29.Tag, TextBox20.Tag, ModE, TextBox21.Tag, TextBox23.Tag, txtNumSucursal.Text, promediocomision, numSucursalPertenece, NroTimbrado, NumCaja, _
-                                                Me.vuelto, dtFormaCobro, dtCheque, dtTarjeta, dtNotaCredito, CodCobrador, StockNegativo, _NroTimbrado, Iva, Ire, Irp, NoImputaVenta, SucursalPC, _
+                                                Me.vuelto, dtFormaCobro, dtCheque, dtTarjeta, dtNotaCredito, CodCobrador, StockNegativo, _NroTimbrado, Iva, Ire, Irp, NoImputaVenta, IpMaquinaSuc, _
                                                 CodApertura, Val(lblPedido.Tag), 0, 0, "0")
 
             If TextBox1.Text = 0 Then
@@ -322,7 +322,7 @@ Partial Public Class VentasPDVnuevo
                     If codticket = 16 Then
                         informe.ImprimirBoletaVentaLegal(nomImpresora, Principal.RANGOTICKET, Val(TextBox1.Text), SucCodigo, canDecimales, EmpCodigo, UsuCodigo, IpMaquina)
                     Else
-                        informe.ImprimirBoletaVentaJalvotro(nomImpresora, Val(TextBox1.Text), SucCodigo, numCitacion, canDecimales, EmpCodigo, Label39.Text, vuelto, puerto, NroTimbrado, timbradopc, FechaValidez, UsuCodigo, contado, "")
+                        informe.ImprimirBoletaVenta(nomImpresora, Val(TextBox1.Text), SucCodigo, numCitacion, canDecimales, EmpCodigo, Label39.Text, vuelto, puerto, NroTimbrado, timbradopc, FechaValidez, UsuCodigo, contado, "")
                     End If
 
                 Else
@@ -336,7 +336,7 @@ Partial Public Class VentasPDVnuevo
                     If codticket = 16 Then
                         informe.ImprimirBoletaVentaLegal(nomImpresora, Principal.RANGOTICKET, Val(TextBox1.Text), SucCodigo, canDecimales, EmpCodigo, UsuCodigo, IpMaquina)
                     Else
-                        informe.ImprimirBoletaVentaJalvotro(nomImpresora, Val(TextBox1.Text), SucCodigo, numCitacion, canDecimales, EmpCodigo, Label39.Text, vuelto, puerto, NroTimbrado, timbradopc, FechaValidez, UsuCodigo, contado, "")
+                        informe.ImprimirBoletaVenta(nomImpresora, Val(TextBox1.Text), SucCodigo, numCitacion, canDecimales, EmpCodigo, Label39.Text, vuelto, puerto, NroTimbrado, timbradopc, FechaValidez, UsuCodigo, contado, "")
                     End If
                 End If
             End If

@@ -154,7 +154,7 @@ Partial Public Class VentasPDVnuevo
             nomImpresora = ""
             Try
                 TextBox4.Text = ""
-                dr = sentdetpc.Ultimo(codcompro, IpMaquina, EmpCodigo, sentFuncion.Validar_Tabla("CODSUCURSAL", "SUCURSAL", "NUMSUCURSAL", Principal.SucursalPC, EmpCodigo))
+                dr = sentdetpc.Ultimo(codcompro, IpMaquina, EmpCodigo, sentFuncion.Validar_Tabla("CODSUCURSAL", "SUCURSAL", "NUMSUCURSAL", Principal.IpMaquinaSuc, EmpCodigo))
                 Try
                     While dr.Read
                         numero = dr("ultimo") + 1

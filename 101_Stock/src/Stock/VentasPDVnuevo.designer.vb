@@ -26,7 +26,7 @@ Partial Class VentasPDVnuevo
         sentIva = New Global.SentIva.IVA()
         Me.SentSaldoCliente = New Global.SentSaldoCliente.SaldoCliente()
         sentautorizacion = New Global.SentAutorizacion.Autorizacion()
-        sentdetpc = New Global.SentRangoComprobanteDetalle.SentRangoComprobanteDetalle()
+        sentdetpc = New SentRangoComprobanteDetalle.SentRangoComprobanteDetalle()
         dtFormaCobro = New System.Data.DataTable("dtFormaCobro")
         dtCheque = New System.Data.DataTable("dtCheque")
         dtTarjeta = New System.Data.DataTable("dtTarjeta")
