@@ -130,7 +130,7 @@ Partial Public Class VentasSucursal
 
         ' This is reset to 0 so a cancelled search can be told apart from a chosen quote.
         Campo_clave_tablas = 0
-        Buscar_Tabla("PRESUPUESTOVENTAS P INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = P.CODCOMPROBANTE " & _
+        MdBuscador.Buscar_Tabla("PRESUPUESTOVENTAS P INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = P.CODCOMPROBANTE " & _
                      "INNER JOIN VENDEDOR V ON V.CODVENDEDOR = P.CODVENDEDOR " & _
                      "INNER JOIN CLIENTES CL ON CL.CODCLIENTE = P.CODCLIENTE " & _
                      "INNER JOIN ZONA Z ON CL.CODZONA = Z.CODZONA ", _
@@ -358,7 +358,7 @@ Partial Public Class VentasSucursal
         ' On an exception the message is shown and detPedidoNo stays an empty table.
         detPedidoNo.Rows.Clear()
         Try
-            detPedidoNo = sentVentas.DsDetallePedidoNoCubierto(TextBox2.Tag, SucCodigo, EmpCodigo)
+            detPedidoNo = sentVentas2.DsDetallePedidoNoCubierto(TextBox2.Tag, SucCodigo, EmpCodigo)
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try

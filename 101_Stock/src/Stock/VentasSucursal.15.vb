@@ -418,7 +418,7 @@ Partial Public Class VentasSucursal
     Public Sub verificarRemision()
         Dim entregado As Long = 0
         Dim noentregado As Long = 0
-        dr = sentVentas.drDetalleRemisiones18(TextBox1.Text, 0)
+        dr = sentVentas2.drDetalleRemisiones18(TextBox1.Text, 0)
         While dr.Read
             If dr.Item("CANTIDADVENTA") = dr.Item("CANTIDADENTREGA") Then
                 entregado = entregado + 1

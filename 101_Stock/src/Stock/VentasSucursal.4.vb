@@ -304,7 +304,7 @@ Partial Public Class VentasSucursal
             ' Nothing is sent when there are no uncovered orders. Errors are shown to the user and
             ' not rethrown.
             If detPedidoNo.Rows.Count > 0 Then
-                If sentVentas.EliminarPedidosCubiertos(detPedidoNo) = False Then
+                If sentVentas2.EliminarPedidosCubiertos(detPedidoNo) = False Then
                     MessageBox.Show("Verifique:" & vbCrLf & "No se han eliminados los Pedidos No Cubiertos.", "ATENCIÓN")
                 End If
             End If
@@ -317,7 +317,7 @@ Partial Public Class VentasSucursal
     Public Sub VerificarPedidosNoCubiertos()
         Try
             'Se elimina los pedidos no cubiertos viejos
-            If sentVentas.EliminarPedidosNoCubiertosViejos() = False Then
+            If sentVentas2.EliminarPedidosNoCubiertosViejos() = False Then
                 MessageBox.Show("No se han eliminado pedidos viejos.")
             End If
         Catch ex As Exception

@@ -205,7 +205,7 @@ Partial Public Class VentasSucursal
         If TextBox3.Text <> "" And Me.cmdGrabar.Enabled = True Then
             Me.Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, EmpCodigo)
 
-            TextBox17.Text = sentFuncion.recuperarTimbrado(txtNumSucursal.Tag, TextBox3.Tag, IpMaquina, EmpCodigo)
+            TextBox17.Text = sentVentas.recuperarTimbrado(txtNumSucursal.Tag, TextBox3.Tag, IpMaquina, EmpCodigo)
             If TextBox17.Text = 0 Or TextBox17.Text = "" Then
                 Mensaje("Este comprobante no tiene asignado un nro de Timbrado, por favor verifique")
                 TextBox3.Text = ""

@@ -58,7 +58,7 @@ Partial Public Class VentasSucursal
                     If TxtMoneda3.Text.Length = 0 Then
                         TxtMoneda3.Text = 0
                     End If
-                    dr = Producto_Sucursal(Val(TextBox9.Tag), TipoO)
+                    dr = sentVentas.Producto_Sucursal(Val(TextBox9.Tag), TipoO)
                     AcSt = Validar_Tabla("ACTUALIZARSTOCK", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo, "")
                     If dr.HasRows Then
                         While dr.Read
@@ -68,7 +68,7 @@ Partial Public Class VentasSucursal
                                 ' allowed, the stock of type 18 (branch "002") is read. If it has
                                 ' any, the line is flagged as a transfer and switched to that
                                 ' branch.
-                                dr3 = Producto_Sucursal(Val(TextBox9.Tag), 18)
+                                dr3 = sentVentas.Producto_Sucursal(Val(TextBox9.Tag), 18)
                                 While dr3.Read()
                                     cantsuc = dr3.Item("cantidad")
                                 End While
@@ -174,7 +174,7 @@ Partial Public Class VentasSucursal
                     ds.Dispose()
                     ds.Clear()
 
-                    ds = Productos_Datos(codproducto, EmpCodigo, SucCodigo, 1, TextBox6.Tag)
+                    ds = sentVentas.Productos_Datos(codproducto, EmpCodigo, SucCodigo, 1, TextBox6.Tag)
 
                     ' The old bindings are cleared first because Windows Forms throws an
                     ' ArgumentException when a property is bound twice.
