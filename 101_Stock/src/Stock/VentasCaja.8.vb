@@ -153,7 +153,7 @@ Partial Public Class VentasCaja
         End If
         Return True
     End Function
-    Private Sub TextBox3_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox3_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox3.Validated
         Mensaje(sentFuncion.validacion_codigo_tabla_dependiente(Me.cmdGrabar, Me.TextBox3, Me.Label20, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", EmpCodigo))
         If TextBox3.Text <> "" Then
             If Me.cmdGrabar.Text = "&Grabar" Then

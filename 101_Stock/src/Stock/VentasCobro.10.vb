@@ -161,7 +161,7 @@ Partial Public Class VentasCobro
     End Sub
 
 
-    Private Sub txtNumSucursal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtNumSucursal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNumSucursal.KeyPress
         Dim car As Short = Asc(e.KeyChar)
         Const letras As Object = "abcdefghijklmnñopqrstuvwxyzABCDEFGHIJKLMNÑOPQRSTUVWXYZáéíóúÁÉÍÓÚ/&#@0123456789" & Chr(Keys.Back) & Chr(Keys.Enter) & " *"
         ' Any key outside this set, including control keys other than Backspace and Enter, becomes
@@ -193,7 +193,7 @@ Partial Public Class VentasCobro
         End If
         If car = 0 Then e.Handled = True
     End Sub
-    Private Sub txtNumSucursal_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtNumSucursal_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNumSucursal.KeyDown
         'Es necesario solo para los upload. Me permite subir y bajar los campos.
         Select Case e.KeyCode
             Case Keys.Up
@@ -202,7 +202,7 @@ Partial Public Class VentasCobro
                 TextBox3.Focus()
         End Select
     End Sub
-    Private Sub txtNumSucursal_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtNumSucursal_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNumSucursal.Validated
         ' Lookup runs only while the form is in edit mode. An empty field is left alone.
         If cmdGrabar.Enabled = True Then
             If txtNumSucursal.Text.Length = 0 Then Exit Sub
@@ -261,7 +261,7 @@ Partial Public Class VentasCobro
         Next
     End Sub
 
-    Private Sub Ventas_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub Ventas_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         Dim LaEnsambladoraActual As System.Reflection.Assembly
         Dim elArchivo, ruta As String
         'Obtengo el path y el nombre del archivo ElriVo.xml
@@ -347,7 +347,7 @@ Partial Public Class VentasCobro
         End If
     End Sub
 
-    Private Sub dgDetalle_Scroll(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dgDetalle_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgDetalle.Scroll
         If cmdGrabar.Enabled Then
             TxtMoneda3.Focus()
         Else
@@ -374,7 +374,7 @@ Partial Public Class VentasCobro
         End Try
 
     End Sub
-    Private Sub Panel1_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Panel1_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Panel1.VisibleChanged
         If Panel1.Visible = True Then
             MostrarDataGrid()
         End If
@@ -398,14 +398,14 @@ Partial Public Class VentasCobro
         End If
         sentVentas.Dispose()
     End Sub
-    Private Sub TextBox18_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox18_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox18.KeyPress
         Dim car As Short = Asc(e.KeyChar)
         If car = Keys.Enter Then
             TextBox9.Focus()
         End If
         If car = 0 Then e.Handled = True
     End Sub
-    Private Sub TextBox18_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox18_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox18.KeyDown
         'Es necesario solo para los upload. Me permite subir y bajar los campos.
         Select Case e.KeyCode
             Case Keys.Up
@@ -552,14 +552,14 @@ Partial Public Class VentasCobro
         Next
 
     End Sub
-    Private Sub TxtMoneda27_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtMoneda27_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtMoneda27.KeyPress
         Dim car As Short = Asc(e.KeyChar)
         If car = Keys.Enter Then
             TextBox29.Focus()
         End If
         If car = 0 Then e.Handled = True
     End Sub
-    Private Sub TxtMoneda27_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TxtMoneda27_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtMoneda27.KeyDown
         'Es necesario solo para los upload. Me permite subir y bajar los campos.
         Select Case e.KeyCode
             Case Keys.Up
@@ -569,7 +569,7 @@ Partial Public Class VentasCobro
         End Select
     End Sub
 
-    Private Sub textbox29_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub textbox29_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox29.TextChanged
     End Sub
 
 End Class
