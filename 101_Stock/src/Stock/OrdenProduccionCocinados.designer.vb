@@ -264,14 +264,14 @@ Partial Class OrdenProduccionCocinados
         '
         'Volcar2
         '
-        Me.Volcar2.Location = New System.Drawing.Point(272, 124)
+        Me.Volcar2.Location = New System.Drawing.Point(142, 124)
         Me.Volcar2.Name = "Volcar2"
         Me.Volcar2.Size = New System.Drawing.Size(120, 22)
         Me.Volcar2.TabIndex = 26
         '
         'Borrar2
         '
-        Me.Borrar2.Location = New System.Drawing.Point(402, 124)
+        Me.Borrar2.Location = New System.Drawing.Point(12, 124)
         Me.Borrar2.Name = "Borrar2"
         Me.Borrar2.Size = New System.Drawing.Size(120, 22)
         Me.Borrar2.TabIndex = 27
