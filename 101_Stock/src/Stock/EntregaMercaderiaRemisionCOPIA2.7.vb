@@ -384,7 +384,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
 
     End Sub
 
-    Private Sub TextBox6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox6.TextChanged
 
     End Sub
 
@@ -555,7 +555,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
     Private Sub TextBox42_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox42.Validated
     End Sub
 
-    Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox3.TextChanged
 
     End Sub
 
@@ -612,7 +612,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
 
     End Sub
 
-    Private Sub TextBox9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox9.TextChanged
 
     End Sub
 
@@ -620,7 +620,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
 
     End Sub
 
-    Private Sub Volcar1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Volcar1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Volcar1.Click
 
     End Sub
 
@@ -645,7 +645,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
         End If
     End Sub
 
-    Private Sub dgDetalle_Navigate(ByVal sender As Object, ByVal ne As System.Windows.Forms.NavigateEventArgs)
+    Private Sub dgDetalle_Navigate(ByVal sender As Object, ByVal ne As System.Windows.Forms.NavigateEventArgs) Handles dgDetalle.Navigate
 
     End Sub
 
