@@ -17,22 +17,18 @@ Imports Reportes.SentFunciones
 Namespace Stock
 Partial Public Class VentasFarmaciaManuales
     Inherits System.Windows.Forms.Form
-    ''' <summary>
-    ''' None of these helpers is created with New here, so each stays Nothing until assigned, and a
-    ''' call through one before then throws NullReferenceException.
-    ''' </summary>
-    Dim sentFuncion As Funcion.Funcion
-    Dim sentfuncion2 As Funcion.Cadenas
+    Dim sentFuncion As New Funcion.Funcion
+    Dim sentfuncion2 As New Funcion.Cadenas
     ''' <summary>
     ''' VB names are case-insensitive, so in expressions inside this class sentVentas, sentIva,
     ''' SentSaldoCliente and sentautorizacion refer to these fields and hide the namespaces spelled
     ''' the same way. Reach a namespace member through Global.
     ''' </summary>
-    Dim sentVentas As SentVentas.Ventas
-    Dim sentIva As SentIva.IVA
-    Dim SentSaldoCliente As SentSaldoCliente.SaldoCliente
-    Dim sentautorizacion As SentAutorizacion.Autorizacion
-    Dim sentdetpc As SentRangoComprobanteDetalle.SentRangoComprobanteDetalle
+    Dim sentVentas As New SentVentas.Ventas
+    Dim sentIva As New SentIva.IVA
+    Dim SentSaldoCliente As New SentSaldoCliente.SaldoCliente
+    Dim sentautorizacion As New SentAutorizacion.Autorizacion
+    Dim sentdetpc As New SentRangoComprobanteDetalle.SentRangoComprobanteDetalle
 #Region "Variables Locales"
 
     ''' <summary>
@@ -42,9 +38,9 @@ Partial Public Class VentasFarmaciaManuales
     Dim vuelto As String
     Dim banimpreso As Integer
     Dim myDataSet2
-    Dim detVentas As System.Data.DataTable
-    Dim detCobranza As System.Data.DataTable
-    Dim detAjustes As System.Data.DataTable
+    Dim detVentas As New System.Data.DataTable("detVentas")
+    Dim detCobranza As New System.Data.DataTable("detCobranza")
+    Dim detAjustes As New System.Data.DataTable("detAjustes")
     Dim detPrecio As System.Data.DataTable
     Dim detRemision As DataTable
     Dim detallePedido As System.Data.DataTable
