@@ -1,8 +1,8 @@
 Namespace Stock
 ''' <summary>
 ''' The start and the background of this copy of the purchase screen, as its built copy
-''' CompraCOPIAconretencion starts: the colours of ElriVo.xml (written back on closing), the
-''' screen emptied, the buttons for browsing and the company's purchases loaded.
+''' CompraCOPIAconretencion starts: the colours of ElriVo.xml (written back on closing), then the
+''' screen's own Cancelar (emptied, the buttons for browsing, the company's purchases loaded).
 ''' </summary>
 Partial Public Class CompraCOPIAVerificacion
 
@@ -10,10 +10,7 @@ Partial Public Class CompraCOPIAVerificacion
         Colores(Me, TopLeftColor, BottomRightColor, False)
         dtCodigo = New DataTable("CODIGO")
         dtDescripcion = New DataTable("DESCRIPCION")
-        limpiar()
-        HabilitarBotones()
-        CargarDatos = True
-        VerificarDatos()
+        Cancelar()
     End Sub
 
     Private Sub CompraCOPIAVerificacion_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
