@@ -365,8 +365,8 @@ Partial Public Class Compras
         Return comando
     End Function
 
-    Private Shared Sub Ejecutar(ByVal sentencias As List(Of SqlCommand))
-        Dim cn As SqlConnection = New BD.ABD().Abrir()
+    Private Shared Sub Ejecutar(ByVal sentencias As List(Of SqlCommand), Optional ByVal conexion As String = Nothing)
+        Dim cn As SqlConnection = If(conexion Is Nothing, New BD.ABD(), New BD.ABD() With {.Conect = conexion}).Abrir()
         Dim transaccion As SqlTransaction = cn.BeginTransaction()
         Try
             For Each comando As SqlCommand In sentencias
