@@ -47,4 +47,17 @@ Public Class ClienteTestsK1
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CadaBotonMuestraElPanelDeSusDatos()
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim cliente = CType(Sesion.Pulsar("ClienteToolStripMenuItem1"), Cliente)
+            Sesion.Cerrar(Sub() cliente.cmdIdentificacion.PerformClick())
+            Assert.True(cliente.TextBox4.Parent.Visible)
+            Sesion.Cerrar(Sub() cliente.cmdUbicacion.PerformClick())
+            Assert.True(cliente.TextBox22.Parent.Visible)
+            Assert.False(cliente.TextBox4.Parent.Visible)
+        End Using
+    End Sub
+
 End Class

@@ -79,29 +79,15 @@ Partial Public Class Cliente
     ''' The buttons of the panels show one panel of the customer's data at a time.
     ''' </summary>
     Private Sub Panel(ByVal visible As Panel)
-        For Each p As Panel In New Panel() {Panel0, Panel1, Panel2, Panel3, Panel4}
+        For Each p As Panel In New Panel() {Panel0, Panel1, Panel2, Panel3, Panel4, Panel5}
             p.Visible = p Is visible
         Next
     End Sub
 
-    Private Sub cmdIdentificacion_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdIdentificacion.Click
-        Panel(Panel0)
-    End Sub
-
-    Private Sub cmdUbicacion_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdUbicacion.Click
-        Panel(Panel1)
-    End Sub
-
-    Private Sub cmdObservacion_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdObservacion.Click
-        Panel(Panel2)
-    End Sub
-
-    Private Sub cmdVentas_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdVentas.Click
-        Panel(Panel3)
-    End Sub
-
-    Private Sub cmddatosctacte_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmddatosctacte.Click
-        Panel(Panel4)
+    ''' <summary>Each button shows its own panel, in the designer's order (as its copy ClienteSimple).</summary>
+    Private Sub Paneles_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdVistaPrevia.Click, cmdIdentificacion.Click, cmdUbicacion.Click, cmdVentas.Click,
+        cmdObservacion.Click, cmddatosctacte.Click
+        Panel({Panel0, Panel1, Panel2, Panel3, Panel4, Panel5}(Array.IndexOf(New Object() {cmdVistaPrevia, cmdIdentificacion, cmdUbicacion, cmdVentas, cmdObservacion, cmddatosctacte}, sender)))
     End Sub
 
     Private Sub HabilitarBotones()
@@ -285,8 +271,8 @@ Partial Public Class Cliente
         If TextBox2.Text.Trim = "" And TextBox3.Text.Trim = "" Then Mensaje("Ingrese un Nombre o un Apellido") : TextBox2.Focus() : Exit Sub
         If Val(TextBox19.Tag) = 0 Then Mensaje("Ingrese un Tipo de Cliente") : Panel(Panel0) : TextBox19.Focus() : Exit Sub
         If Val(TextBox6.Tag) = 0 Then Mensaje("Ingrese un Tipo de Lista de Precios") : Panel(Panel0) : TextBox6.Focus() : Exit Sub
-        If TextBox4.Text.Trim = "" And TextBox5.Text.Trim = "" Then Mensaje("Ingrese un DNI o un RUC") : Panel(Panel0) : TextBox4.Focus() : Exit Sub
-        If Val(TextBox22.Tag) = 0 Then Mensaje("Asigne una Zona") : Panel(Panel1) : TextBox22.Focus() : Exit Sub
+        If TextBox4.Text.Trim = "" And TextBox5.Text.Trim = "" Then Mensaje("Ingrese un DNI o un RUC") : Panel(Panel1) : TextBox4.Focus() : Exit Sub
+        If Val(TextBox22.Tag) = 0 Then Mensaje("Asigne una Zona") : Panel(Panel2) : TextBox22.Focus() : Exit Sub
         Dim nuevo As Boolean = cmdGrabar.Text = "&Grabar"
         If nuevo AndAlso sentFuncion.Validar_Tabla("CODCLIENTE", "CLIENTES", "NUMCLIENTE", TextBox1.Text, EmpCodigo) > 0 Then
             Mensaje("Código de Cliente ya existe...") : TextBox1.Focus() : Exit Sub
