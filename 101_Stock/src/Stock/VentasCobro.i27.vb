@@ -65,54 +65,11 @@ Partial Public Class VentasCobro
         TextBox9.Focus()
     End Sub
 
-    ''' <summary>
-    ''' The line in the line's boxes written into detVentas (Pantallas.LineasNota): row Linea when a line
-    ''' is being changed (EstadoDetalle 2), else a new row. The discount of the line comes off the unit
-    ''' price; a line with VAT (an amount in TxtMoneda6 or a 100% discount, and a coefficient) is taxed: its
-    ''' net price is the discounted price over the VAT coefficient and its VAT that net's rate, as the copies
-    ''' compute it (with CALCIVA, the rate and coefficient of the taxed line's boxes TxtMoneda22/23).
-    ''' </summary>
+    ''' <summary>The line in the line's boxes written into detVentas (Pantallas.EscribirLineaVenta), its discount that of the line (TxtMoneda29).</summary>
     Private Sub MakeDataSet(Optional ByVal lineaPedido As Integer = 0)
         If detVentas.Columns.Count = 0 Then detVentas = LineasNota()
-        Dim cantidad As Decimal = TxtMoneda3.Text, precio As Decimal = TxtMoneda4.Text, desclinea As Decimal = TxtMoneda29.Text
-        Dim poriva As Decimal = TxtMoneda19.Text, coeficiente As Decimal = TxtMoneda20.Text
-        If Principal.CALCIVA = 1 AndAlso CDec(TxtMoneda6.Text) <> 0 Then
-            coeficiente = TxtMoneda23.Text
-            poriva = TxtMoneda22.Text
-        End If
-        Dim porDesc As Decimal = Math.Min(desclinea, 100)
-        Dim neto As Decimal = precio - precio * porDesc / 100
-        Dim importe As Decimal = Math.Round(cantidad * (precio - Math.Round(precio * desclinea / 100, canDecimales)), canDecimales)
-        Dim exenta As Boolean = CDec(TxtMoneda6.Text) = 0 And desclinea <> 100 Or coeficiente = 0
-        Dim iva As Decimal = 0
-        If Not exenta Then
-            neto = Math.Round(neto / coeficiente, 2)
-            iva = Math.Round(cantidad * neto * poriva / 100, 2)
-        End If
         If Not myDataSet.Tables.Contains("detVentas") Then myDataSet.Tables.Add(detVentas)
-        TxtMoneda5.TextoSQL(If(exenta, importe, 0D))
-        TxtMoneda6.TextoSQL(If(exenta, 0D, importe))
-        Dim fila As DataRow
-        If EstadoDetalle = 2 Then
-            fila = detVentas.Rows(Linea - 1)
-            ultimaLinea = Linea - 1
-            Linea = 0
-            EstadoDetalle = 0
-        Else
-            fila = detVentas.NewRow
-            fila("Lin") = detVentas.Rows.Count + 1
-            detVentas.Rows.Add(fila)
-            ultimaLinea = 0
-        End If
-        For Each valor As Object() In {({"Codigo", TextBox9.Text}), ({"Descripcion", TextBox10.Text}), ({"Cantidad", TxtMoneda3.Text}), ({"precioventabruto", TxtMoneda4.Text}),
-                                       ({"precioventaneto", neto}), ({"precioventalista", precioventalista}), ({"Exenta", TxtMoneda5.Text}), ({"Gravada", TxtMoneda6.Text}),
-                                       ({"Iva", iva}), ({"DescuentoLinea", TxtMoneda29.Text}), ({"PorIva", poriva}), ({"PorDesc", porDesc}),
-                                       ({"Descuento", cantidad * precio * porDesc / 100}), ({"UltimoCosto", TxtMoneda18.Text}), ({"Costopromedio", TxtMoneda28.Text}),
-                                       ({"Eliminado", 0}), ({"Porcencomi", TxtMoneda30.Text}), ({"LINEAPEDIDO", lineaPedido}),
-                                       ({"CodProducto", sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo)}),
-                                       ({"CodMoneda", sentFuncion.Validar_Tabla("CODMONEDA", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo)})}
-            fila(CStr(valor(0))) = valor(1)
-        Next
+        EscribirLineaVenta(Me, detVentas, Linea, EstadoDetalle, ultimaLinea, TxtMoneda29.Text, canDecimales, ({"precioventalista", precioventalista}), ({"LINEAPEDIDO", lineaPedido}))
         MakeTotales()
     End Sub
 
