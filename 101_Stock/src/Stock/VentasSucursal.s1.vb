@@ -7,14 +7,54 @@ Namespace Stock
 Partial Public Class VentasSucursal
 
     ''' <summary>
+    ''' The screen made as its copies (VentasLX, VentasFarmacia) are: the data classes and tables that their
+    ''' declarations make and VentasSucursal's only declare, made before InitializeComponent (whose boxes'
+    ''' handlers already read the lines' table); then its components, and the old orders not covered removed.
+    ''' </summary>
+    Public Sub New()
+        sentFuncion = New Funcion.Funcion
+        sentVentas = New SentVentas.Ventas
+        sentVentas2 = New SentVentasAut.Form1
+        sentCompras = New SentCompras.Compras
+        sentIva = New SentIva.IVA
+        SentSaldoCliente = New SentSaldoCliente.SaldoCliente
+        sentautorizacion = New SentAutorizacion.Autorizacion
+        sentdetpc = New SentRangoComprobanteDetalle.SentRangoComprobanteDetalle
+        SentTransferencias = New SentTransferencias.Transferencias
+        myDataSet = New DataSet("myDataSet")
+        myDataSet2 = New DataSet("myDataSet2")
+        MakeTable()
+        MakeTableFpago()
+        detPrecio = New DataTable
+        detRemision = New DataTable("detRemision")
+        detVentas2 = New DataTable
+        detTransferencias = New DataTable
+        dtDatos = New DataTable
+        TablaIva = New DataTable
+        TablaDescuento = New DataTable
+        dsRecorrer = New DataSet
+        dsMoverVentas = New DataSet
+        dsIva2 = New DataSet
+        txtPrecio = New TxtMoneda.TxtMoneda
+        estadotxt = New TextBox
+        activotxt = New TextBox
+        CargarDatos = True
+        todoentregado = True
+        InitializeComponent()
+        VerificarPedidosNoCubiertos()
+    End Sub
+
+    ''' <summary>
     ''' The line in the line's boxes written into detVentas (Pantallas.EscribirLineaVenta) with the
-    ''' warehouse it is served from and the order's quantity pending; its discount is the sale's
-    ''' (TxtMoneda17) with CALCDESC, else the list's (TxtMoneda21), as its copy VentasLX takes it.
+    ''' warehouse it is served from, the order's quantity pending and no quantity authorized beyond the
+    ''' stock (this screen authorizes none); its discount is the sale's (TxtMoneda17) with CALCDESC, else
+    ''' the list's (TxtMoneda21), as its copy VentasLX takes it.
     ''' </summary>
     Private Sub MakeDataSet(Optional ByVal lineaPedido As Integer = 0)
         If Not myDataSet.Tables.Contains("detVentas") Then myDataSet.Tables.Add(detVentas)
         EscribirLineaVenta(Me, detVentas, Linea, EstadoDetalle, ultimaLinea, If(CALCDESC = 1, TxtMoneda17, TxtMoneda21).Text, canDecimales,
-                           ({"precioventalista", precioventalista}), ({"LINEAPEDIDO", lineaPedido}), ({"Suc", TextBox27.Text}), ({"CantidadPendiente", pendiente}))
+                           ({"precioventalista", precioventalista}), ({"LINEAPEDIDO", lineaPedido}), ({"Suc", TextBox27.Text}), ({"CantidadPendiente", pendiente}),
+                           ({"CantAuto", 0}), ({"AutoPor", ""}))
         MakeTotales()
     End Sub
 
@@ -100,10 +140,13 @@ Partial Public Class VentasSucursal
         Botones(Me, False)
     End Sub
 
-    ''' <summary>The lines' table (Pantallas.LineasNota) with the line's warehouse and the order's quantity pending.</summary>
+    ''' <summary>
+    ''' The lines' table (Pantallas.LineasNota) with the line's warehouse, the order's quantity pending and
+    ''' the quantity authorized and by whom, which the sale's save (SentVentasAut.Form1's insertar) reads.
+    ''' </summary>
     Private Sub MakeTable()
         detVentas = LineasNota()
-        For Each columna As String In {"Suc", "CantidadPendiente"}
+        For Each columna As String In {"Suc", "CantAuto", "AutoPor", "CantidadPendiente"}
             detVentas.Columns.Add(columna, GetType(String))
         Next
     End Sub
