@@ -85,7 +85,7 @@ Partial Module Pantallas
         Dim nombres() As String = If(linea,
             {"TextBox9", "TextBox10", "TxtMoneda3", "TxtMoneda4", "TxtMoneda5", "TxtMoneda6", "TxtMoneda18", "TxtMoneda19", "TxtMoneda20", "TxtMoneda21",
              "TxtMoneda28", "TxtMoneda29", "TxtMoneda30", "TxtMoneda31"},
-            {"TextBox1", "TextBox2", "TextBox3", "TextBox4", "TextBox6", "TextBox7", "TextBox18", "TextBox20", "TextBox21", "TextBox23", "TextBox24", "TextBox29",
+            {"TextBox1", "TextBox2", "TextBox3", "TextBox4", "TextBox5", "TextBox6", "TextBox7", "TextBox18", "TextBox20", "TextBox21", "TextBox23", "TextBox24", "TextBox29",
              "TextBox45", "txtCliente", "txtTipoComprobante", "txtTimbrado", "txtRuc", "txtNumSucursal", "TxtWhatsapp", "txtbcocliente", "Label19", "Label20",
              "Label21", "Label29", "Label36", "Label39", "Label41", "Label43", "Label47", "lblDescripSuc", "lblPedido", "TxtMoneda1", "TxtMoneda2", "TxtMoneda7",
              "TxtMoneda8", "TxtMoneda9", "TxtMoneda10", "TxtMoneda11", "TxtMoneda12", "TxtMoneda27"})

@@ -174,7 +174,7 @@ Partial Public Class VentasSucursal
                     ds.Dispose()
                     ds.Clear()
 
-                    ds = sentVentas.Productos_Datos(codproducto, EmpCodigo, SucCodigo, 1, TextBox6.Tag)
+                    ds = Productos_Datos(codproducto, EmpCodigo, SucCodigo, 1, TextBox6.Tag)
 
                     ' The old bindings are cleared first because Windows Forms throws an
                     ' ArgumentException when a property is bound twice.

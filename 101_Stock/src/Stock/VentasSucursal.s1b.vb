@@ -89,5 +89,15 @@ Partial Public Class VentasSucursal
         If txtFocus.Text = "nolimpiar" Then TextBox9.Focus()
     End Sub
 
+    ''' <summary>
+    ''' The product's data for the line, as SentVentas.Ventas reads it, with the last cost also as
+    ''' ULTIMOCOSTOSINIVA, which the price box binds: the last cost is kept without VAT (the purchase
+    ''' copies read it so).
+    ''' </summary>
+    Private Function Productos_Datos(ByVal producto As Long, ByVal empresa As Long, ByVal sucursal As Long, ByVal lista As Long, ByVal moneda As Long) As DataSet
+        Productos_Datos = sentVentas.Productos_Datos(producto, empresa, sucursal, lista, moneda)
+        Productos_Datos.Tables(0).Columns.Add("ULTIMOCOSTOSINIVA", GetType(Decimal), "ULTIMOCOSTO")
+    End Function
+
 End Class
 End Namespace
