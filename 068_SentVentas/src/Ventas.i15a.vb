@@ -28,7 +28,7 @@ Partial Public Class Ventas
         Return insertar(codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, numVenta, fechaVenta, cotizacion1, cotizacion2, total_exenta,
                         total_gravada, total_iva, total_descuento, porcendescuento, codvendedor, estado, tipoVenta, detalles, detcobranza, modalidad, codigo_ip, tipoprecio,
                         "", codigo_ip, codCompro, "0", "0", 0, codcondicion, 0, codchofer, "", "0", "", "", 0, "0", formaCobro, New DataTable, New DataTable, New DataTable,
-                        "0", "1", "", "0", "0", "0", "0")
+                        "0", "1", recuperarTimbrado(codSucursal, codCompro, codigo_ip, codEmpresa), "0", "0", "0", "0")
     End Function
 
     ''' <summary>The sale's header, as the full Anular and eliminar take it.</summary>
