@@ -102,6 +102,7 @@ Partial Public Class Ventas
             Dim tasa As Decimal = CDec(linea("PorIva"))
             If tasa = 0 Then exenta += importe Else gravada += importe : iva += Math.Round(importe - importe / (1 + tasa / 100), 2)
         Next
+        gravada -= iva
         Dim guardado As Boolean = New Funcion.Funcion().EnTransaccion(
             Function(c)
                 Dim comprobante As Object() = {"@IP", If(codigo_ip, ""), "@EMPRESA", codEmpresa, "@SUCURSAL", codSucursal, "@COMPROBANTE", codComprobante}
@@ -110,15 +111,15 @@ Partial Public Class Ventas
                       comprobante.Concat({"@NUMERO", numero}).ToArray())
                 codVenta = CLng(Valor(c, "SELECT ISNULL(MAX(CODVENTA), 0) + 1 FROM VENTAS"))
                 Valor(c, "INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODSUCURSAL, CODCLIENTE, CODCOMPROBANTE, CODMONEDA, NUMVENTA, NROTIMBRADO, INICIOVALIDEZTIMBRADO, FECHAVENTA, " &
-                      "COTIZACION1, COTIZACION2, CODVENDEDOR, CODUSUARIO, CODCONDICION, CODLISTA, TIPOPRECIO, NUMCAJA, TOTALEXENTA, TOTALGRAVADA, TOTALIVA, TOTALVENTA, " &
+                      "COTIZACION1, COTIZACION2, CODVENDEDOR, CODUSUARIO, CODCONDICION, CODLISTA, TIPOPRECIO, NUMCAJA, TOTALEXENTA, TOTALGRAVADA, TOTALIVA, TOTALDESCUENTO, " &
                       "ESTADO, CODCOBRADOR, CODESTADIA, CODHABITACION, FECGRA) VALUES (@VENTA, @EMPRESA, @SUCURSAL, @CLIENTE, @COMPROBANTE, @MONEDA, @NUMVENTA, @TIMBRADO, " &
                       "NULLIF(@VALIDEZ, ''), @FECHA, @COTIZACION1, @COTIZACION2, @VENDEDOR, @USUARIO, @CONDICION, @LISTA, @TIPOPRECIO, @CAJA, @EXENTA, @GRAVADA, @IVA, " &
-                      "@TOTAL, 0, @COBRADOR, NULLIF(@ESTADIA, 0), NULLIF(@HABITACION, 0), GETDATE())",
+                      "0, 0, @COBRADOR, NULLIF(@ESTADIA, 0), NULLIF(@HABITACION, 0), GETDATE())",
                       "@VENTA", codVenta, "@EMPRESA", codEmpresa, "@SUCURSAL", codSucursal, "@CLIENTE", codCliente, "@COMPROBANTE", codComprobante, "@MONEDA", codMoneda,
                       "@NUMVENTA", If(esTicket, CStr(numero), establecimiento & puntoExpedicion & CStr(numero).PadLeft(7, "0"c)), "@TIMBRADO", If(nroTimbrado, ""),
                       "@VALIDEZ", If(inicioValidezTimbrado, ""), "@FECHA", fechaVenta, "@COTIZACION1", cotizacion1, "@COTIZACION2", cotizacion2, "@VENDEDOR", codVendedor,
                       "@USUARIO", codUsuario, "@CONDICION", codCondicion, "@LISTA", codLista, "@TIPOPRECIO", tipoPrecio, "@CAJA", numCaja,
-                      "@EXENTA", exenta, "@GRAVADA", gravada, "@IVA", iva, "@TOTAL", exenta + gravada, "@COBRADOR", codCobrador, "@ESTADIA", codEstadia, "@HABITACION", codHabitacion)
+                      "@EXENTA", exenta, "@GRAVADA", gravada, "@IVA", iva, "@COBRADOR", codCobrador, "@ESTADIA", codEstadia, "@HABITACION", codHabitacion)
                 For n As Integer = 0 To detalles.Rows.Count - 1
                     Dim l As DataRow = detalles.Rows(n)
                     Valor(c, "INSERT INTO VENTASDETALLE (CODVENTA, LINEANUMERO, CODPRODUCTO, CODMONEDA, DESCRIPCION, CANTIDADVENTA, PRECIOVENTABRUTO, PRECIOVENTANETO, " &

@@ -565,7 +565,7 @@ namespace SqlServer
             var cols = new List<Col>();
             using (var c = db.CreateCommand())
             {
-                c.CommandText = "SELECT name FROM pragma_table_info(@n)";
+                c.CommandText = "SELECT name FROM pragma_table_xinfo(@n) WHERE hidden <> 1";
                 c.Parameters.AddWithValue("@n", name);
                 using (var r = c.ExecuteReader()) while (r.Read()) cols.Add(new Col(r.GetString(0), null));
             }
@@ -609,6 +609,15 @@ namespace SqlServer
             var parts = new List<string>(); var key = new List<string>();
             foreach (var c in def.ColumnDefinitions)
             {
+                if (c.ComputedColumnExpression != null)
+                {
+                    // A computed column: SQLite's generated column on the columns of its own row, named bare.
+                    var row = new Scope(null); row.Srcs.Add(new Src(ti.Name, def.ColumnDefinitions.Where(d => d.DataType != null).Select(d => new Col(d.ColumnIdentifier.Value, Translator.TypeOf(d.DataType))).ToList()));
+                    var x = new Translator(this).E(c.ComputedColumnExpression, row);
+                    ti.Cols.Add(new Col(c.ColumnIdentifier.Value, x.t));
+                    parts.Add(Q(c.ColumnIdentifier.Value) + " AS (" + x.sql.Replace(Q(ti.Name) + ".", "") + ")");
+                    continue;
+                }
                 var t = Translator.TypeOf(c.DataType);
                 ti.Cols.Add(new Col(c.ColumnIdentifier.Value, t));
                 bool notNull = c.Constraints.OfType<NullableConstraintDefinition>().Any(n => !n.Nullable);

@@ -106,7 +106,7 @@ Public Class MovimientosVentasTests
     ''' Ventas from Movimientos > Ventas > Show Room: a cash sale to customer 15 of 2 × 1.000 of each
     ''' product is stored with the next number of the machine's range, its two lines and its total
     ''' (4.000, taxed and VAT), takes the quantities from the branch's stock and shows in Informes >
-    ''' Ventas > Facturas Emitidas.
+    ''' Ventas > Facturas Emitidas with that total.
     ''' </summary>
     <Fact>
     Public Sub Venta_DeDosProductos_GuardaLineasYTotales_MueveElStock_YTomaElNumeroDelRango()
@@ -137,7 +137,7 @@ Public Class MovimientosVentasTests
             Principal.reporte = Nothing
             Sesion.Cerrar(AddressOf CType(listado.Controls.Find("cmdMostrar", True).First(), Button).PerformClick)
             Using lector As New StreamReader(CType(Principal.reporte, CrystalDecisions.CrystalReports.Engine.ReportDocument).ExportToStream(ExportFormatType.CharacterSeparatedValues))
-                Assert.Contains("4717", lector.ReadToEnd())
+                Assert.Matches(",4717,.*,""4000,00"",", lector.ReadToEnd())
             End Using
             Principal.Ver?.Close()
             Principal.MDI.Dispose()

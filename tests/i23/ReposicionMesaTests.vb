@@ -123,7 +123,7 @@ Public Class ReposicionMesaTests
     <Fact>
     Public Sub Webhook_PublicaCadaVentaDeHabitacionUnaVez()
         Ejecutar("UPDATE VENTAS SET WEBHOOKESTADO = 1 WHERE CODHABITACION IS NOT NULL " &
-                 "INSERT INTO VENTAS (CODVENTA, CODEMPRESA, NUMVENTA, FECHAVENTA, CODHABITACION, TOTALVENTA) VALUES (23901, 1, '23901', GETDATE(), 7, 110)")
+                 "INSERT INTO VENTAS (CODVENTA, CODEMPRESA, NUMVENTA, FECHAVENTA, CODHABITACION) VALUES (23901, 1, '23901', GETDATE(), 7)")
         Dim puerto As Integer = New Random().Next(30000, 40000)
         Dim recibidos As New List(Of String)
         Using servidor As New Net.HttpListener
