@@ -104,7 +104,7 @@ Public Class MovimientosVentasTests
 
     ''' <summary>
     ''' Ventas from Movimientos > Ventas > Show Room: a cash sale to customer 15 of 2 × 1.000 of each
-    ''' product is stored with the next number of the machine's range, its two lines and its total
+    ''' product is stored with the next number of the machine's range after the branch and the point of issue (001 001), its two lines and its total
     ''' (4.000, taxed and VAT), takes the quantities from the branch's stock and shows in Informes >
     ''' Ventas > Facturas Emitidas.
     ''' </summary>
@@ -125,9 +125,9 @@ Public Class MovimientosVentasTests
                                                      Linea(v, "152", "2", "1000")
                                                      v.cmdGrabar.PerformClick()
                                                  End Sub, Nothing))
-            Assert.Equal("4717|15|0|4000|2", CStr(Valor("SELECT RTRIM(NUMVENTA) + '|' + CONVERT(VARCHAR, CODCLIENTE) + '|' + CONVERT(VARCHAR, MODALIDADPAGO) + '|' + " &
+            Assert.Equal("0010010004717|15|0|4000|2", CStr(Valor("SELECT RTRIM(NUMVENTA) + '|' + CONVERT(VARCHAR, CODCLIENTE) + '|' + CONVERT(VARCHAR, MODALIDADPAGO) + '|' + " &
                                                         "CONVERT(VARCHAR, CONVERT(INT, TOTALGRAVADA + TOTALIVA)) + '|' + CONVERT(VARCHAR, (SELECT COUNT(*) FROM VENTASDETALLE D WHERE D.CODVENTA = V.CODVENTA)) " &
-                                                        "FROM VENTAS V WHERE NUMVENTA = '4717'")))
+                                                        "FROM VENTAS V WHERE NUMVENTA = '0010010004717'")))
             Assert.Equal({antes(0) - 2, antes(1) - 2}, {stock(151), stock(152)})
             Assert.Equal(4717L, CLng(Valor("SELECT ULTIMO FROM DETPC WHERE IP = '001' AND CODCOMPROBANTE = 151")))
             ' Informes > Ventas > Facturas Emitidas, this month's sales, from a new main window as the
@@ -137,7 +137,7 @@ Public Class MovimientosVentasTests
             Principal.reporte = Nothing
             Sesion.Cerrar(AddressOf CType(listado.Controls.Find("cmdMostrar", True).First(), Button).PerformClick)
             Using lector As New StreamReader(CType(Principal.reporte, CrystalDecisions.CrystalReports.Engine.ReportDocument).ExportToStream(ExportFormatType.CharacterSeparatedValues))
-                Assert.Contains("4717", lector.ReadToEnd())
+                Assert.Contains("0010010004717", lector.ReadToEnd())
             End Using
             Principal.Ver?.Close()
             Principal.MDI.Dispose()

@@ -60,6 +60,7 @@ Partial Public Class Ventas
         TextBox11.Text = 1
         TextBox13.Text = 1
         Label19.Text = "" : Label21.Text = "" : DeshabilitarBotones()
+        txtNumSucursal_Validated(txtNumSucursal, EventArgs.Empty) ' the branch's parent number that the sale's number begins with
         Me.cmdGrabar.Text = "&Grabar" : CheckBox1.Enabled = False : GroupBox7.Enabled = True
         decimalmoneda()
 

@@ -367,6 +367,7 @@ Partial Public Class Ventas
                     TextBox3.Focus()
                     Exit Sub
                 End If
+                TextBox4.Text = CStr(numSucursalPertenece).PadLeft(3, "0"c) & CStr(NroTimbrado).PadLeft(3, "0"c) & TextBox4.Text.PadLeft(7, "0"c)
                 Dim v As Long
                 Dim t As Long
                 t = TextBox3.Tag

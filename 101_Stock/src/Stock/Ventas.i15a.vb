@@ -23,6 +23,7 @@ Partial Public Class Ventas
         MakeTableFpago()
         limpiar()
         limpiarDetalle()
+        txtNumSucursal.Text = sentFuncion.Descripcion_Tabla("NUMSUCURSAL", "SUCURSAL", "CODSUCURSAL", SucCodigo, EmpCodigo)
         MoverLinea(TextBox9, False)
         Panel1.Visible = False
         cmdGrabar.Enabled = False
