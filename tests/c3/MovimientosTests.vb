@@ -41,6 +41,8 @@ Public Class MovimientosTests
         Dim hoy As String = Date.Today.ToString("yyyyMMdd")
         Ejecutar("INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO, CODMONEDA, CODIVA, ULTIMOCOSTO, COSTOPP, PRODUCTOACTIVO) VALUES (31, 1, '3100', 'YERBA', 1, 1, 1000, 900, 1)")
         Ejecutar("INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, CANTIDAD) VALUES (31, 1, 10)")
+        Ejecutar("INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO, CODMONEDA, COSTOPP, PRODUCTOACTIVO) VALUES (32, 1, '3200', 'AZUCAR', 1, 500, 1)")
+        Ejecutar("INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, CANTIDAD) VALUES (32, 1, 10)")
         Ejecutar("INSERT INTO IVA (CODIVA, CODEMPRESA, NUMIVA, DESIVA, PORCENTAJEIVA, COHEFICIENTE) VALUES (1, 1, '10', 'IVA 10', 10, 1.1)")
         Ejecutar("INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, DECIMALES, PRIORIDAD) VALUES (1, 1, 'GS', 'GUARANIES', 0, 1)")
         Ejecutar("INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, DECIMALES, PRIORIDAD) VALUES (2, 1, 'US', 'DOLARES', 2, 2)")
@@ -57,12 +59,12 @@ Public Class MovimientosTests
         Ejecutar("INSERT INTO SUCURSAL (CODSUCURSAL, CODEMPRESA, NUMSUCURSAL, DESSUCURSAL, CODSUCURSALPERTENECE) VALUES (2, 1, 2, 'DEPOSITO', 2)")
     End Sub
 
-    ''' <summary>Runs the action with a timer that closes every modal window (message boxes, confirmations) it opens, answering Yes.</summary>
-    Private Shared Sub Cerrando(ByVal accion As Action)
+    ''' <summary>Runs the action with a timer that closes every modal window (message boxes, confirmations) it opens, answering Yes; the screen itself, when it is one, stays.</summary>
+    Private Shared Sub Cerrando(ByVal accion As Action, Optional ByVal pantalla As Form = Nothing)
         Dim reloj As New Timer With {.Interval = 150}
         AddHandler reloj.Tick, Sub()
                                    For Each abierto As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                       If abierto.Modal Then
+                                       If abierto.Modal AndAlso abierto IsNot pantalla Then
                                            abierto.DialogResult = DialogResult.Yes
                                            abierto.Close()
                                        End If
@@ -221,26 +223,40 @@ Public Class MovimientosTests
         Assert.Equal(1L, CLng(Ejecutar("SELECT COUNT(*) FROM INVENTARIO WHERE CODEMPRESA = 1 AND CODCOMPROBANTE = 44 AND TIPOINVENTARIO = 1")))
     End Sub
 
+    ''' <summary>
+    ''' Movimientos > Transferencia de Productos opens with its customer-type list and no error box; two
+    ''' products typed in and left (the second with no last cost, only its average one)
+    ''' go from CASA CENTRAL to branch 2: the quantities leave the one and reach the other.
+    ''' </summary>
     <Fact>
     Public Sub Transferencia_GrabaElTrasladoEntreSucursales()
+        Dim stock = Function(producto As Integer, sucursal As Integer) CDec(If(Ejecutar("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = " & producto & " AND CODSUCURSAL = " & sucursal), 0D))
+        Dim antes = {stock(31, 1), stock(32, 1), stock(31, 2), stock(32, 2)}
+        Dim tipo As Object = Nothing
         Using New Cultura("es-PY")
-            Dim f As New Transferencia
-            Cerrando(Sub()
-                         f.Show()
-                         Application.DoEvents()
-                         f.cmdNuevo.PerformClick()
-                         Escribir(f.TextBox7, "2")
-                         Escribir(f.TextBox3, "TRA")
-                         Escribir(f.TxtMoneda7, "10")
-                         Escribir(f.TextBox9, "3100")
-                         Escribir(f.TxtMoneda3, "3")
-                         f.txtFocus.Text = "linea"
-                         Evento(f.txtFocus, "OnGotFocus")
-                         f.cmdGrabar.PerformClick()
-                         f.Close()
-                     End Sub)
+            Sesion.Abrir()
+            Sesion.Pulsar("TransferenciaToolStripMenuItem",
+                          Sub(f) Cerrando(Sub()
+                                              Dim t = CType(f, Transferencia)
+                                              tipo = t.ComboBox1.SelectedValue
+                                              t.cmdNuevo.PerformClick()
+                                              Escribir(t.TextBox3, "TRA")
+                                              Escribir(t.TextBox7, "2")
+                                              Escribir(t.TxtMoneda7, "10")
+                                              For Each codigo In {"3100", "3200"}
+                                                  Escribir(t.TextBox9, codigo)
+                                                  Escribir(t.TxtMoneda3, "3")
+                                                  t.txtFocus.Text = "linea"
+                                                  Evento(t.txtFocus, "OnGotFocus")
+                                              Next
+                                              t.cmdGrabar.PerformClick()
+                                              t.Close()
+                                          End Sub, f))
+            Principal.MDI.Dispose()
         End Using
-        Assert.Equal(1L, CLng(Ejecutar("SELECT COUNT(*) FROM TRANFERENCIA WHERE CODEMPRESA = 1 AND CODCOMPROBANTE = 43")))
+        Assert.DoesNotContain(Sesion.Mensajes, Function(m) m.StartsWith("No se pudo realizar la Conexi"))
+        Assert.Equal("CONS", tipo)
+        Assert.Equal({antes(0) - 3, antes(1) - 3, antes(2) + 3, antes(3) + 3}, {stock(31, 1), stock(32, 1), stock(31, 2), stock(32, 2)})
     End Sub
 
 End Class

@@ -329,11 +329,11 @@ Partial Public Class Transferencia
     Sub cargartipocliente()
         ComboBox1.DataBindings.Clear()
         Try
-            ComboBox1.DataSource = sentFuncion.tipocliente(EmpCodigo)
-            ' The Table. prefix requires the bound source to expose a table named Table with
-            ' NOMBRE and CODIGO columns.
-            ComboBox1.DisplayMember = "Table.NOMBRE"
-            ComboBox1.ValueMember = "Table.CODIGO"
+            ComboBox1.DataSource = sentFuncion.tipocliente(EmpCodigo).Tables("Table")
+            ' The source is the data set's table named Table, with NOMBRE and CODIGO columns (Mono's
+            ' combo does not follow a "Table." member path into a DataSet).
+            ComboBox1.DisplayMember = "NOMBRE"
+            ComboBox1.ValueMember = "CODIGO"
             ' The customer type defaults to CONS, and Tag keeps the Validar_Tabla result for that
             ' default.
             ComboBox1.SelectedValue = "CONS"

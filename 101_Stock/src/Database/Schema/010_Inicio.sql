@@ -237,7 +237,8 @@ CREATE TABLE PRODUCTOS (
     STOCKPAQUETE NUMERIC(18,5),
     COSTOPP NUMERIC(18,5),
     COSTOANTERIOR NUMERIC(18,5),
-    ULTIMOCOSTO NUMERIC(18,5),
+    -- A product with no last cost holds 0, as the product screens write it (Transferencia reads it unwrapped).
+    ULTIMOCOSTO NUMERIC(18,5) DEFAULT 0,
     FECHAPP DATETIME,
     USUPP NUMERIC(18,0),
     FECHAINGRESO DATETIME,
