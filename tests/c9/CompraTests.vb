@@ -3,8 +3,8 @@ Imports Stock
 Imports Xunit
 
 ''' <summary>
-''' The purchase screens of Movimientos > Compra (and the import purchase that Devolución de Compra opens) on the SQL Server stand-in, created as its menu
-''' handler creates it and driven through its own buttons and fields; what it stored read back.
+''' The purchase screens of Movimientos > Compra, Compra de Importación and Devolución de Compra on the SQL Server stand-in, created as their menu
+''' handlers create them and driven through their own buttons and fields; what they stored read back.
 ''' </summary>
 <CollectionDefinition("Compras")>
 Public Class ComprasCollection
@@ -35,10 +35,11 @@ Public Class CompraTests
         End Using
     End Function
 
-    ''' <summary>A product at 10% VAT with 10 in stock, the currencies and their rates of today, the invoice voucher, a supplier, the person in charge, expense type and cost centre.</summary>
+    ''' <summary>A product at 10% VAT with 10 in stock and no discount, the currencies and their rates of today, the invoice and credit note vouchers, a supplier, the person in charge, expense type and cost centre.</summary>
     Private Sub Datos()
         If CLng(Ejecutar("SELECT COUNT(*) FROM PRODUCTOS WHERE CODPRODUCTO = 91")) > 0 Then Exit Sub
-        Ejecutar("INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO, CODMONEDA, CODIVA, ULTIMOCOSTO, COSTOPP, PRODUCTOACTIVO, ACTUALIZARSTOCK) VALUES (91, 1, '9100', 'AZUCAR', 1, 1, 1100, 1000, 1, 1)")
+        Ejecutar("INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO, CODMONEDA, CODIVA, CODDESCUENTO, ULTIMOCOSTO, COSTOPP, PRODUCTOACTIVO, ACTUALIZARSTOCK) VALUES (91, 1, '9100', 'AZUCAR', 1, 1, 1, 1100, 1000, 1, 1)")
+        Ejecutar("INSERT INTO DESCUENTOPRODUCTO (CODDESCUENTO, CODEMPRESA, NUMDESCUENTO, PORCENTAJEDESCUENTO) VALUES (1, 1, '0', 0)")
         Ejecutar("INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, CANTIDAD) VALUES (91, 1, 10)")
         Ejecutar("INSERT INTO IVA (CODIVA, CODEMPRESA, NUMIVA, DESIVA, PORCENTAJEIVA, COHEFICIENTE) VALUES (1, 1, '10', 'IVA 10', 10, 1.1)")
         Ejecutar("INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, DECIMALES, PRIORIDAD) VALUES (1, 1, 'GS', 'GUARANIES', 0, 1)")
@@ -47,6 +48,7 @@ Public Class CompraTests
             Ejecutar("INSERT INTO COTIZACION (CODMONEDA, CODEMPRESA, FECHAMOVIMIENTO, FACTORCOBRO, FACTORVENTA) VALUES (" & moneda & ", 1, '" & Date.Today.ToString("yyyyMMdd") & "', 1, 1)")
         Next
         Ejecutar("INSERT INTO TIPOCOMPROBANTE (CODCOMPROBANTE, CODEMPRESA, NUMTIPOCOMPRO, DESCOMPROBANTE, ELECTRONICO) VALUES (51, 1, 'FC', 'FACTURA COMPRA', 0)")
+        Ejecutar("INSERT INTO TIPOCOMPROBANTE (CODCOMPROBANTE, CODEMPRESA, NUMTIPOCOMPRO, DESCOMPROBANTE, ELECTRONICO) VALUES (52, 1, 'NC', 'NOTA CREDITO COMPRA', 0)")
         Ejecutar("INSERT INTO PROVEEDOR (CODPROVEEDOR, CODEMPRESA, NUMPROVEEDOR, APELLIDO, NOMBRE) VALUES (1, 1, '1', 'PROVEEDOR', 'UNO')")
         Ejecutar("INSERT INTO RESPONSABLE (NUMRESPONSABLE, CODEMPRESA, DESRESPONSABLE) VALUES ('1', 1, 'COMPRAS')")
         Ejecutar("INSERT INTO TIPOGASTODET (CODTIPOGASTODET, CODEMPRESA, NUMTIPOGASTODET, DESTIPOGASTODET) VALUES (1, 1, '1', 'MERCADERIAS')")
@@ -57,13 +59,17 @@ Public Class CompraTests
         Return CDec(Ejecutar("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 91 AND CODSUCURSAL = 1"))
     End Function
 
-    ''' <summary>Runs the action with a timer that closes every modal window (message boxes, confirmations) it opens, answering Yes.</summary>
-    Private Shared Sub Cerrando(ByVal accion As Action)
+    ''' <summary>
+    ''' Runs the action with a timer that closes every modal window (message boxes, confirmations) it opens but the screen,
+    ''' answering Yes (or respuesta); vistos gets their titles.
+    ''' </summary>
+    Private Shared Sub Cerrando(ByVal accion As Action, Optional ByVal pantalla As Form = Nothing, Optional ByVal respuesta As DialogResult = DialogResult.Yes, Optional ByVal vistos As List(Of String) = Nothing)
         Dim reloj As New Timer With {.Interval = 150}
         AddHandler reloj.Tick, Sub()
                                    For Each abierto As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                       If abierto.Modal Then
-                                           abierto.DialogResult = DialogResult.Yes
+                                       If abierto.Modal AndAlso abierto IsNot pantalla Then
+                                           vistos?.Add(abierto.Text)
+                                           abierto.DialogResult = respuesta
                                            abierto.Close()
                                        End If
                                    Next
@@ -168,22 +174,76 @@ Public Class CompraTests
         Assert.Equal(5500D, CDec(Ejecutar("SELECT SUM(IMPORTECUOTA) FROM FACTURAPAGAR WHERE CODCOMPRA = " & codigo)))
     End Sub
 
-    ''' <summary>The import purchase, as Movimientos > Devolución de Compra creates it, saves the invoice as an import and adds to the stock.</summary>
+    ''' <summary>
+    ''' Movimientos > Compra de Importación (the menu's DevolucionDeCompra item) saves the invoice as an import
+    ''' and adds to the stock; closed as its window's X closes it, validating every box, the program goes on.
+    ''' </summary>
     <Fact>
-    Public Sub CompraImportacion_GrabaLaFacturaComoImportacion_YSumaLaCantidadAlStock()
+    Public Sub CompraImportacion_DesdeElMenu_GrabaLaImportacionYAlCerrarlaElProgramaSigue()
         Dim antes As Decimal = Stock()
+        Dim errores As New List(Of Exception)
+        Dim anotar As Threading.ThreadExceptionEventHandler = Sub(s, e) errores.Add(e.Exception)
+        Dim alCerrar As New List(Of String)
         Using New Cultura("es-PY")
-            Dim f As New CompraImportacion
-            Cerrando(Sub()
-                         f.Show()
-                         Application.DoEvents()
-                         Comprar(f, "001-001-0000004", 0)
-                         f.Close()
-                     End Sub)
+            Sesion.Abrir()
+            AddHandler Application.ThreadException, anotar
+            Try
+                Sesion.Pulsar("DevolucionDeCompraToolStripMenuItem",
+                    Sub(f)
+                        Cerrando(Sub() Comprar(f, "001-001-0000004", 0), f)
+                        Cerrando(Sub() f.Close(), f, vistos:=alCerrar)
+                    End Sub)
+            Finally
+                RemoveHandler Application.ThreadException, anotar
+            End Try
+            Principal.MDI.Dispose()
         End Using
+        ' An exception that no handler takes ends the program under Mono; no message box either.
+        Assert.Empty(errores)
+        Assert.Empty(alCerrar)
         Assert.Equal(1L, CLng(Ejecutar("SELECT IMPORTACION FROM COMPRAS WHERE NUMCOMPRA = '001-001-0000004'")))
         Assert.Equal(5500D, CDec(Ejecutar("SELECT TOTALCOMPRA FROM COMPRAS WHERE NUMCOMPRA = '001-001-0000004'")))
         Assert.Equal(antes + 5, Stock())
+    End Sub
+
+    ''' <summary>
+    ''' Movimientos > Devolución de Compra (the menu's Receta item): 4 of a purchase's 5 returned at its cost of 1.100 (10% VAT included)
+    ''' store the VAT that the 4.400 hold, 400 on 4.000, and take the 4 out of the stock.
+    ''' </summary>
+    <Fact>
+    Public Sub DevolucionDeCompra_DesdeElMenu_GrabaElIvaIncluidoEnLoDevueltoYRestaElStock()
+        Dim antes As Decimal
+        Using New Cultura("es-PY")
+            Dim compra As New CompraCOPIAconretencion
+            Cerrando(Sub()
+                         compra.Show()
+                         Application.DoEvents()
+                         Comprar(compra, "001-001-0000005", 0)
+                         compra.Close()
+                     End Sub)
+            antes = Stock()
+            Sesion.Abrir()
+            Sesion.Pulsar("RecetaToolStripMenuItem",
+                Sub(f)
+                    Dim c = Function(nombre As String) f.Controls.Find(nombre, True).Single()
+                    ' Not the whole purchase: only the line typed.
+                    Cerrando(Sub()
+                                 Escribir(c("TextBox2"), "1")
+                                 Escribir(c("TextBox3"), "NC")
+                                 Escribir(c("TextBox4"), "001-001-0000001")
+                                 c("txtNroTimbrado").Text = "12345678"
+                                 Escribir(c("TextBox8"), "FC")
+                                 Escribir(c("TextBox7"), "001-001-0000005")
+                                 Escribir(c("TextBox9"), "9100")
+                                 Escribir(c("TxtMoneda3"), "4")
+                                 Evento(c("Volcar2"), "OnClick")
+                                 CType(c("cmdGrabar"), Button).PerformClick()
+                             End Sub, f, DialogResult.No)
+                End Sub)
+            Principal.MDI.Dispose()
+        End Using
+        Assert.Equal("4400|4000|400", CStr(Ejecutar("SELECT CONVERT(VARCHAR, CONVERT(INT, TOTALDEVOLUCION)) + '|' + CONVERT(VARCHAR, CONVERT(INT, TOTALGRAVADA)) + '|' + CONVERT(VARCHAR, CONVERT(INT, TOTALIVA)) FROM DEVOLUCIONCOMPRA WHERE NUMDEVOLUCION = '001-001-0000001'")))
+        Assert.Equal(antes - 4, Stock())
     End Sub
 
 End Class

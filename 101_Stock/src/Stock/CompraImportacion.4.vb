@@ -392,15 +392,15 @@ Partial Public Class CompraImportacion
 
         Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdAceptaFormaPago, TextBox19, Label64, "CODTIPOCHEQUE", "TIPOCHEQUE", "DESTIPOCHEQUE", "NUMTIPOCHEQUE", EmpCodigo), WinPopup1)
 
-        rangoinicio = funcion.Descripcion_Tabla("RANGO2", "CHEQUERA", "CODBANCO = " & TextBox30.Tag & "" & "  and CODTIPOCHEQUE = " & TextBox19.Tag & " AND NUMCUENTA", TextBox29.Text.Trim, EmpCodigo)
+        rangoinicio = funcion.Descripcion_Tabla("RANGO2", "CHEQUERA", "CODBANCO = " & Val(TextBox30.Tag) & "" & "  and CODTIPOCHEQUE = " & Val(TextBox19.Tag) & " AND NUMCUENTA", TextBox29.Text.Trim, EmpCodigo)
 
-        If rangoinicio < Val(funcion.Descripcion_Tabla("ULTIMONUMERO+1", "CHEQUERA", "CODBANCO = " & TextBox30.Tag & "" & "  and CODTIPOCHEQUE = " & TextBox19.Tag & " AND NUMCUENTA", TextBox29.Text.Trim, EmpCodigo)) Then
+        If rangoinicio < Val(funcion.Descripcion_Tabla("ULTIMONUMERO+1", "CHEQUERA", "CODBANCO = " & Val(TextBox30.Tag) & "" & "  and CODTIPOCHEQUE = " & Val(TextBox19.Tag) & " AND NUMCUENTA", TextBox29.Text.Trim, EmpCodigo)) Then
             Mensaje("El número de Cheque generado supera el rango establecido, verifique la chequera", WinPopup1)
             TextBox27.Text = ""
             Exit Sub
         End If
 
-        TextBox27.Text = funcion.Descripcion_Tabla("ULTIMONUMERO+1", "CHEQUERA", "CODBANCO = " & TextBox30.Tag & "" & "  and CODTIPOCHEQUE = " & TextBox19.Tag & " AND NUMCUENTA", TextBox29.Text.Trim, EmpCodigo)
+        TextBox27.Text = funcion.Descripcion_Tabla("ULTIMONUMERO+1", "CHEQUERA", "CODBANCO = " & Val(TextBox30.Tag) & "" & "  and CODTIPOCHEQUE = " & Val(TextBox19.Tag) & " AND NUMCUENTA", TextBox29.Text.Trim, EmpCodigo)
         If TextBox27.Text = "0" Then TextBox27.Text = ""
 
     End Sub

@@ -1,6 +1,6 @@
 Namespace Stock
 ''' <summary>
-''' The main part of the import purchase screen (Movimientos > Devolución de Compra opens it),
+''' The main part of the import purchase screen (Movimientos > Compra de Importación opens it),
 ''' beside its payment and import-costing parts, as the purchase screen (CompraCOPIAconretencion):
 ''' the header (TextBox8 branch, TextBox2 supplier, TextBox3 voucher, TextBox4 number, Fecha1
 ''' date, TextBox6 currency with its rates in TxtMoneda1/2, TextBox7 person in charge, TextBox11 expense type, TextBox12 cost centre, TextBox23 payment
@@ -23,6 +23,8 @@ Partial Public Class CompraImportacion
         For Each oculto As Control In {TextBox1, TxtMoneda15, TxtMoneda17, TxtMoneda20, TxtMoneda24, TxtMoneda25, TxtMoneda27, TxtMoneda28, Panel1, Panel3, Panel4, Panel5, Panel6}
             oculto.Visible = False
         Next
+        ' The hidden payment panel's boxes emptied as its hiding empties them: closing validates every box.
+        Panel6_VisibleChanged1(Panel6, EventArgs.Empty)
         MakeTable()
         MakeTablePaganza()
         MakeTableFormaPago()

@@ -140,11 +140,11 @@ Partial Public Class CompraImportacion
     Private TipoPago As String
     ''' <summary>
     ''' These are declared without WithEvents, so no Handles clause can attach to them. Their events
-    ''' can only be wired with AddHandler, and they stay Nothing until assigned.
+    ''' can only be wired with AddHandler; they are created here, as the copy Compras creates its own.
     ''' </summary>
-    Private cotizacion1 As TxtMoneda.TxtMoneda
-    Private cotizacion2 As TxtMoneda.TxtMoneda
-    Private importeFormaPago As TxtMoneda.TxtMoneda
+    Private cotizacion1 As New TxtMoneda.TxtMoneda
+    Private cotizacion2 As New TxtMoneda.TxtMoneda
+    Private importeFormaPago As New TxtMoneda.TxtMoneda
     ''' <summary>
     ''' Amounts are Decimal, so sums and differences are exact in base ten. Going past about 7.9 ×
     ''' 10^28 throws OverflowException instead of wrapping.

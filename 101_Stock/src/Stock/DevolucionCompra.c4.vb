@@ -213,7 +213,7 @@ Partial Public Class DevolucionCompra
         Dim cantidad As Decimal = CDec(TxtMoneda3.Text)
         Dim costo As Decimal = CDec(TxtMoneda4.Text)
         Dim poriva As Decimal = CDec(Val(TxtMoneda19.Text))
-        Dim coeficiente As Decimal = CDec(Val(TxtMoneda20.Text))
+        Dim coeficiente As Decimal = CDec(TxtMoneda20.Text)
         Dim descuento As Decimal = If(CALCDESC = "1", CDec(Val(TxtMoneda17.TxtMonedaBase)), CDec(Val(TxtMoneda21.TxtMonedaBase)))
         Dim neto As Decimal = costo - costo * descuento / 100
         Dim descuentototal As Decimal = Math.Round(cantidad * costo * descuento / 100, Candecimales)
