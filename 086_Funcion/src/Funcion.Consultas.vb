@@ -85,12 +85,13 @@ Partial Public Class Funcion
     End Function
 
     ''' <summary>
-    ''' True when the company's main currency (CONFIGURACION.MONEDA1) shows decimals
-    ''' (MONEDA.DECIMALES = 1).
+    ''' True when the company's main currency (CONFIGURACION.MONEDA1), in which both rates of a
+    ''' document are given (Moneda_Cotizacion), shows decimals: its MONEDA.DECIMALES is not 0, as the
+    ''' screens read that column for a currency's amounts.
     ''' </summary>
     Public Function DecimalPrincipal(ByVal codigo_empresa As Long) As Boolean
         Dim valor As Object = Consultar("SELECT MAX(M.DECIMALES) FROM CONFIGURACION C INNER JOIN MONEDA M ON M.CODMONEDA = C.MONEDA1 WHERE C.CODEMPRESA = @EMPRESA", Nothing, codigo_empresa)
-        Return Not (IsDBNull(valor) OrElse valor Is Nothing) AndAlso CInt(valor) = 1
+        Return Not (IsDBNull(valor) OrElse valor Is Nothing) AndAlso CInt(valor) <> 0
     End Function
 
     ''' <summary>

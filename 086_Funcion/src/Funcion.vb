@@ -131,10 +131,14 @@ Partial Public Class Funcion
 
     ''' <summary>
     ''' The rates of a currency on a date, in table "Table": MONEDA1 and MONEDA2 of the company's
-    ''' configuration, then Cotizacion1Venta/Compra and Cotizacion2Venta/Compra, the value of one
-    ''' unit of the currency in MONEDA1 and in MONEDA2, from the COTIZACION rows of that date
-    ''' (FACTORVENTA for sales, FACTORCOBRO for purchases). The rates are text in the es-PY form
-    ''' "6.950,00" that the callers convert. No rate for the date gives an empty table.
+    ''' configuration, then Cotizacion1Venta/Compra, the value of one unit of the currency in MONEDA1,
+    ''' and Cotizacion2Venta/Compra, the value of one unit of MONEDA2 in MONEDA1, from the COTIZACION
+    ''' rows of that date (FACTORVENTA for sales, FACTORCOBRO for purchases). A document keeps them as
+    ''' its COTIZACION1 and COTIZACION2, both in MONEDA1, so that the rate boxes take MONEDA1's
+    ''' decimals (DecimalPrincipal): an amount times COTIZACION1 / COTIZACION2 is the amount in MONEDA2,
+    ''' as the inventory close converts a cost and the import purchase its prices, and the tint sale
+    ''' stores MONEDA1's and MONEDA2's factors. The rates are text in the es-PY form "6.950,00" that
+    ''' the callers convert. No rate for the date gives an empty table.
     ''' </summary>
     Public Function Moneda_Cotizacion(ByVal codigo_empresa As Long, ByVal codigo_moneda As Long, ByVal fecha As String) As DataSet
         Dim aux As New BD.ABD
@@ -143,7 +147,7 @@ Partial Public Class Funcion
         Try
             Dim cmd As New SqlCommand("SELECT C.MONEDA1, C.MONEDA2, X.CODMONEDA, " &
                 "CAST(X.FACTORVENTA AS NUMERIC(28,10)) / M1.FACTORVENTA AS Cotizacion1Venta, CAST(X.FACTORCOBRO AS NUMERIC(28,10)) / M1.FACTORCOBRO AS Cotizacion1Compra, " &
-                "CAST(X.FACTORVENTA AS NUMERIC(28,10)) / M2.FACTORVENTA AS Cotizacion2Venta, CAST(X.FACTORCOBRO AS NUMERIC(28,10)) / M2.FACTORCOBRO AS Cotizacion2Compra " &
+                "CAST(M2.FACTORVENTA AS NUMERIC(28,10)) / M1.FACTORVENTA AS Cotizacion2Venta, CAST(M2.FACTORCOBRO AS NUMERIC(28,10)) / M1.FACTORCOBRO AS Cotizacion2Compra " &
                 "FROM CONFIGURACION C " &
                 "INNER JOIN COTIZACION X ON X.CODEMPRESA = C.CODEMPRESA AND X.CODMONEDA = @MONEDA AND X.FECHAMOVIMIENTO = @FECHA " &
                 "INNER JOIN COTIZACION M1 ON M1.CODEMPRESA = C.CODEMPRESA AND M1.CODMONEDA = C.MONEDA1 AND M1.FECHAMOVIMIENTO = @FECHA " &
