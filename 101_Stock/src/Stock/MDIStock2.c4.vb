@@ -4,7 +4,9 @@ Partial Public Class MDIStock2
     ''' <summary>
     ''' Consulta > Consulta Precios: the product search that Consulta Productos opens, with the same
     ''' columns; the product chosen is shown with its sale prices (PRECIO, through
-    ''' SentVentas.Ventas.Producto_Precio), one line a price list and currency.
+    ''' SentVentas.Ventas.Producto_Precio), one line a price list and currency, each price with its
+    ''' currency's decimals as the screens show them (none where MONEDA.DECIMALES is 0, else
+    ''' CANDECIMALESIMPORTE).
     ''' </summary>
     Private Sub ConsultaPrecios(ByVal nombre_tabla As String, ByVal nombre_campo_descripcion As String, ByVal nombre_campo_codigo As String, ByVal nombre_campo_numcodigo As String,
                                 ByVal Titulo_Buscador As String, ByVal sentencia_where As String, ByVal group_by As String, ByVal having As String,
@@ -19,8 +21,9 @@ Partial Public Class MDIStock2
             texto &= vbNewLine & "El producto no tiene precio de venta"
         Else
             For Each fila As DataRow In precios.Tables(0).Rows
+                Dim decimales As Integer = If(Val(sentFuncion.Descripcion_Tabla("DECIMALES", "MONEDA", "CODMONEDA", fila("CODMONEDA"), EmpCodigo)) = 0, 0, CInt(Val(CANDECIMALESIMPORTE)))
                 texto &= vbNewLine & sentFuncion.Descripcion_Tabla("DESLISTA", "TIPOLISTA", "CODLISTA", fila("CODLISTA"), EmpCodigo) & " (" &
-                         sentFuncion.Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA", fila("CODMONEDA"), EmpCodigo) & "): " & FormatNumber(fila("PRECIOVENTA"), CANDECIMALESIMPORTE)
+                         sentFuncion.Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA", fila("CODMONEDA"), EmpCodigo) & "): " & FormatNumber(fila("PRECIOVENTA"), decimales)
             Next
         End If
         MsgBox(texto, MsgBoxStyle.Information, "Consulta Precios")
