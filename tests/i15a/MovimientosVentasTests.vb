@@ -105,13 +105,15 @@ Public Class MovimientosVentasTests
     ''' <summary>
     ''' Ventas from Movimientos > Ventas > Show Room: a cash sale to customer 15 of 2 × 1.000 of each
     ''' product is stored with the next number of the machine's range after the branch and the point of issue (001 001), its two lines and its total
-    ''' (4.000, taxed and VAT), takes the quantities from the branch's stock and shows in Informes >
-    ''' Ventas > Facturas Emitidas.
+    ''' (4.000, taxed and VAT), takes the quantities from the branch's stock; the screen, closed, leaves the
+    ''' main window (closing deactivates the machine without a message), whose Informes > Ventas > Facturas
+    ''' Emitidas shows the sale.
     ''' </summary>
     <Fact>
     Public Sub Venta_DeDosProductos_GuardaLineasYTotales_MueveElStock_YTomaElNumeroDelRango()
         Dim stock = Function(producto As Integer) CDec(Valor("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODSUCURSAL = 1 AND CODPRODUCTO = " & producto))
         Dim antes = {stock(151), stock(152)}
+        Dim abierta As Boolean, aviso As String = Nothing
         Using New Cultura("es-PY")
             Sesion.Abrir()
             Sesion.Pulsar("ShowRoomToolStripMenuItem",
@@ -124,15 +126,19 @@ Public Class MovimientosVentasTests
                                                      Linea(v, "151", "2", "1000")
                                                      Linea(v, "152", "2", "1000")
                                                      v.cmdGrabar.PerformClick()
+                                                     v.Close()
+                                                     abierta = v.Visible
+                                                     aviso = Principal.MDI.WinPopup1.WinPopupMensaje
                                                  End Sub, Nothing))
+            Assert.False(abierta)
+            Assert.True(Principal.MDI.Visible)
+            Assert.NotEqual("Ha ocurrido un error al intentar desactivar esta máquina", aviso)
             Assert.Equal("0010010004717|15|0|4000|2", CStr(Valor("SELECT RTRIM(NUMVENTA) + '|' + CONVERT(VARCHAR, CODCLIENTE) + '|' + CONVERT(VARCHAR, MODALIDADPAGO) + '|' + " &
                                                         "CONVERT(VARCHAR, CONVERT(INT, TOTALGRAVADA + TOTALIVA)) + '|' + CONVERT(VARCHAR, (SELECT COUNT(*) FROM VENTASDETALLE D WHERE D.CODVENTA = V.CODVENTA)) " &
                                                         "FROM VENTAS V WHERE NUMVENTA = '0010010004717'")))
             Assert.Equal({antes(0) - 2, antes(1) - 2}, {stock(151), stock(152)})
             Assert.Equal(4717L, CLng(Valor("SELECT ULTIMO FROM DETPC WHERE IP = '001' AND CODCOMPROBANTE = 151")))
-            ' Informes > Ventas > Facturas Emitidas, this month's sales, from a new main window as the
-            ' listings' tests open them.
-            Sesion.Abrir()
+            ' Informes > Ventas > Facturas Emitidas, this month's sales, from the same main window.
             Dim listado = Sesion.Pulsar("FacturasEmitidasToolStripMenuItem")
             Principal.reporte = Nothing
             Sesion.Cerrar(AddressOf CType(listado.Controls.Find("cmdMostrar", True).First(), Button).PerformClick)
@@ -140,6 +146,25 @@ Public Class MovimientosVentasTests
                 Assert.Contains("0010010004717", lector.ReadToEnd())
             End Using
             Principal.Ver?.Close()
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Ventas started with Nuevo and closed with no line entered (no product's VAT rate yet) closes and leaves the main window.
+    ''' </summary>
+    <Fact>
+    Public Sub Venta_NuevaSinLineas_SeCierraYDejaLaVentanaPrincipal()
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim abierta As Boolean
+            Sesion.Pulsar("ShowRoomToolStripMenuItem", Sub(f) Respondiendo(f, Sub()
+                                                                                CType(f, Ventas).cmdNuevo.PerformClick()
+                                                                                f.Close()
+                                                                                abierta = f.Visible
+                                                                            End Sub, Nothing))
+            Assert.False(abierta)
+            Assert.True(Principal.MDI.Visible)
             Principal.MDI.Dispose()
         End Using
     End Sub

@@ -52,6 +52,7 @@ Partial Public Class Ventas
             caja.DataBindings.Clear()
             caja.Text = ""
         Next
+        TxtMoneda19.Text = "0" ' no product's VAT rate yet, which the price box's Validated compares with 0
         TxtMoneda4.ReadOnly = (ModificaPrecio = 0)
         EstadoDetalle = 0
         Linea = 0
