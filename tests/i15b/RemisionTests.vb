@@ -76,50 +76,82 @@ Public Class RemisionTests
         Return CStr(caja.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(caja))
     End Function
 
-    ''' <summary>A sale (voucher FV15, number 001001000015) of two products to a customer, and the remission voucher RE15 of this PC.</summary>
+    ''' <summary>
+    ''' A cash sale (CON) of two products to a customer, 10 × 50.000 and 3 × 20.000, saved through Ventas (Show Room)
+    ''' with the next number of this PC's range (0010010000015), the screen then closed; the remission voucher RE15 of this PC.
+    ''' </summary>
     Private Sub Venta()
         Valor("IF NOT EXISTS (SELECT 1 FROM MONEDA WHERE CODMONEDA = 1) INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, PRIORIDAD, DECIMALES) VALUES (1, 1, 'GS', 'GUARANIES', 1, 0)")
-        Valor("INSERT INTO TIPOCOMPROBANTE (CODCOMPROBANTE, CODEMPRESA, NUMTIPOCOMPRO, DESCOMPROBANTE, VENTAS, REMISION, ELECTRONICO) VALUES (151, 1, 'FV15', 'FACTURA', 1, 0, 0), (152, 1, 'RE15', 'NOTA DE REMISION', 0, 1, 0)")
-        Valor("INSERT INTO DETPC (IP, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, RANGO1, RANGO2, ULTIMO, NROTIMBRADO, IMPRESORA) VALUES ('001', 1, 1, 152, 1, 9999999, 6, '12345678', '')")
+        Valor("IF NOT EXISTS (SELECT 1 FROM MONEDA WHERE CODMONEDA = 2) INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, PRIORIDAD, DECIMALES) VALUES (2, 1, 'US', 'DOLARES', 0, 2)")
+        Valor("INSERT INTO COTIZACION (CODMONEDA, CODEMPRESA, FECHAMOVIMIENTO, FACTORVENTA, FACTORCOBRO) SELECT CODMONEDA, 1, CONVERT(DATETIME, CONVERT(VARCHAR(10), GETDATE(), 103), 103), 1, 1 FROM MONEDA")
+        Valor("INSERT INTO IVA (CODIVA, CODEMPRESA, NUMIVA, DESIVA, PORCENTAJEIVA, COHEFICIENTE, PRIORIDAD) VALUES (151, 1, '10', 'IVA 10', 10, 1.1, 1)")
+        Valor("INSERT INTO DESCUENTOPRODUCTO (CODDESCUENTO, CODEMPRESA, NUMDESCUENTO, PORCENTAJEDESCUENTO) VALUES (151, 1, '0', 0)")
+        Valor("INSERT INTO TIPOCOMPROBANTE (CODCOMPROBANTE, CODEMPRESA, NUMTIPOCOMPRO, DESCOMPROBANTE, VENTAS, REMISION, ELECTRONICO) VALUES (151, 1, 'CON', 'CONTADO', 1, 0, 0), (152, 1, 'RE15', 'NOTA DE REMISION', 0, 1, 0)")
+        Valor("INSERT INTO DETPC (IP, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, RANGO1, RANGO2, ULTIMO, NROTIMBRADO, IMPRESORA) VALUES ('001', 1, 1, 151, 1, 9999999, 14, '12345678', ''), ('001', 1, 1, 152, 1, 9999999, 6, '12345678', '')")
+        Valor("INSERT INTO PROVEEDOR (CODPROVEEDOR, CODEMPRESA, NUMPROVEEDOR, APELLIDO, RUC) VALUES (151, 1, '15', 'TRANSPORTES', '80000015-1')")
         Valor("INSERT INTO VENDEDOR (CODVENDEDOR, CODEMPRESA, NUMVENDEDOR, DESVENDEDOR) VALUES (151, 1, '151', 'ANA')")
-        Valor("INSERT INTO CLIENTES (CODCLIENTE, CODEMPRESA, NUMCLIENTE, APELLIDO, NOMBRE, RUC) VALUES (151, 1, '151', 'PEREZ', 'JUAN', '800-1')")
+        Valor("INSERT INTO CLIENTES (CODCLIENTE, CODEMPRESA, NUMCLIENTE, APELLIDO, NOMBRE, RUC, CODVENDEDOR, DIASVENCIMIENTO, LIMCREDITO) VALUES (151, 1, '151', 'PEREZ', 'JUAN', '800-1', 151, 30, 0)")
         Valor("INSERT INTO CHOFERES (CODCHOFER, CODEMPRESA, NUMCHOFER, DESCHOFER) VALUES (151, 1, '151', 'LUIS')")
         Valor("INSERT INTO VEHICULOS (CODVEHICULO, CODEMPRESA, NUMVEHICULO, DESVEHICULO, CODCHOFER) VALUES (151, 1, '151', 'CAMION', 151)")
-        Valor("INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO, CODMONEDA, PRODUCTOACTIVO) VALUES (151, 1, '15101', 'CEMENTO', 1, 1), (152, 1, '15102', 'ARENA', 1, 1)")
-        Valor("INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMVENTA, FECHAVENTA, CODCLIENTE, CODVENDEDOR, CODMONEDA, ESTADO, COTIZACION1) " &
-              "VALUES (151, 1, 1, 151, '001001000015', CONVERT(DATETIME, CONVERT(VARCHAR(10), GETDATE(), 103), 103), 151, 151, 1, 0, 1)")
-        Valor("INSERT INTO VENTASDETALLE (CODVENTA, LINEANUMERO, CODPRODUCTO, CANTIDADVENTA, PRECIOVENTABRUTO) VALUES (151, 1, 151, 10, 50000), (151, 2, 152, 3, 20000)")
+        Valor("INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO, CODMONEDA, PRODUCTOACTIVO, CODIVA, CODDESCUENTO, ULTIMOCOSTO, COSTOPP, PORCENCOMI) " &
+              "VALUES (151, 1, '15101', 'CEMENTO', 1, 1, 151, 151, 500, 500, 0), (152, 1, '15102', 'ARENA', 1, 1, 151, 151, 500, 500, 0)")
+        Valor("INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, CANTIDAD) VALUES (151, 1, 20), (152, 1, 20)")
+        Item("ShowRoomToolStripMenuItem",
+            Function(f)
+                Select Case True
+                    Case TypeOf f Is Ventas
+                        Dim v = CType(f, Ventas)
+                        v.cmdNuevo.PerformClick()
+                        Escribir(v.TextBox2, "151")
+                        Escribir(v.TextBox3, "CON")
+                        For Each linea In {({"15101", "10", "50000"}), ({"15102", "3", "20000"})}
+                            Escribir(v.TextBox9, linea(0))
+                            v.TxtMoneda3.Text = linea(1)
+                            Escribir(v.TxtMoneda4, linea(2))
+                            v.txtFocus.Text = "linea"
+                            Evento(v.txtFocus, "OnGotFocus")
+                        Next
+                        v.RadioButton1.Checked = True
+                        v.cmdGrabar.PerformClick()
+                        f.Close()
+                    Case TypeOf f Is frmMensaje
+                        CType(f, frmMensaje).DialogResult = DialogResult.No
+                    Case Else
+                        Return False
+                End Select
+                Return True
+            End Function)
     End Sub
 
     ''' <summary>
     ''' Remisión: the sale's voucher and number bring its two lines with all of them pending; delivering
-    ''' all of it (the vehicle, its driver and the delivery point given) saves the note with the next
-    ''' number of this PC's remission voucher, and the screen opens the next one. Anular Remisión finds the
-    ''' note with its search and voids it.
+    ''' all of it (the vehicle, its driver and the delivery point given, the sale's last six digits confirmed)
+    ''' saves the note with the next number of this PC's remission voucher; the screen opens the next one and
+    ''' closes, the program going on. Anular Remisión finds the note with its search and voids it.
     ''' </summary>
     <Fact>
     Public Sub Remision_EntregaLaVentaYAnularLaDejaAnulada()
-        Venta()
         Using New Cultura("es-PY")
             Sesion.Abrir()
-            Dim pendientes As String = "", nota As String = "", siguiente As String = ""
+            Venta()
+            Dim pendientes As String = "", nota As String = "", siguiente As String = "", cerrada As Boolean
             Item("RemisiónToolStripMenuItem",
                 Function(f)
                     Select Case True
                         Case TypeOf f Is EntregaMercaderiaRemisionCOPIA2
                             Dim pantalla = CType(f, EntregaMercaderiaRemisionCOPIA2)
-                            Escribir(pantalla.TextBox3, "FV15")
-                            Escribir(pantalla.TextBox4, "001001000015")
+                            Escribir(pantalla.TextBox3, "CON")
+                            Escribir(pantalla.TextBox4, "0010010000015")
                             pendientes = String.Join(";", CType(pantalla.dgDetalle.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) $"{r("Codigo")}|{r("CantidadVentas")}|{r("Pendientes")}"))
                             Escribir(pantalla.TextBox32, "151")
                             Escribir(pantalla.TextBox37, "1")
                             pantalla.CheckBox1.Checked = True
                             pantalla.cmdGrabar.PerformClick()
                             siguiente = pantalla.TextBox29.Text
-                            Escribir(pantalla.TextBox37, "1")
                             f.Close()
+                            cerrada = Not f.Visible
                         Case TypeOf f Is ConfirmarEntrega
-                            CType(f, ConfirmarEntrega).TextBox2.Text = "001001000015"
+                            CType(f, ConfirmarEntrega).TextBox2.Text = "000015"
                             f.Close()
                         Case TypeOf f Is frmMensaje
                             Dim ventana = CType(f, frmMensaje)
@@ -134,7 +166,10 @@ Public Class RemisionTests
             Assert.Equal("15101|10,00|10,00;15102|3,00|3,00", pendientes)
             Assert.Equal("NOTA DE REMISION N°: 0010010000007", nota)
             Assert.Equal("0010010000008", siguiente)
-            Assert.Equal("151|0|15101:10;15102:3", CStr(Valor("SELECT CONVERT(VARCHAR, CODVENTA) + '|' + CONVERT(VARCHAR, ESTADO) FROM REMISION WHERE NUMREMISION = '0010010000007' AND CODCOMPROBANTE = 152")) & "|" &
+            Assert.True(cerrada)
+            Assert.True(Principal.MDI.Visible)
+            Assert.Equal("0010010000015|0|15101:10;15102:3", CStr(Valor("SELECT RTRIM(V.NUMVENTA) + '|' + CONVERT(VARCHAR, R.ESTADO) FROM REMISION R INNER JOIN VENTAS V ON V.CODVENTA = R.CODVENTA " &
+                                                                          "WHERE R.NUMREMISION = '0010010000007' AND R.CODCOMPROBANTE = 152")) & "|" &
                          String.Join(";", {"15101", "15102"}.Select(Function(p) p & ":" & CInt(Valor("SELECT D.CANTIDAD FROM REMISIONDETALLE D INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = D.CODPRODUCTO WHERE P.CODIGOBARRA = '" & p & "'")))))
 
             Item("AnularRemisiónToolStripMenuItem",
@@ -205,8 +240,7 @@ Public Class RemisionTests
             Sesion.Abrir()
             Dim abiertas As New List(Of String)
             For Each opcion In pantallas
-                ' Closing the delivery screen leaves its delivery point, whose lookup by a blank number fails on this stand-in (NUMSUCURSAL is numeric here).
-                Dim pantalla = Sesion.Pulsar(opcion.Key, Sub(f) If TypeOf f Is EntregaMercaderiaRemisionCOPIA2 Then CType(f, EntregaMercaderiaRemisionCOPIA2).TextBox37.Text = "1")
+                Dim pantalla = Sesion.Pulsar(opcion.Key)
                 abiertas.Add(opcion.Key & "=" & pantalla?.GetType().Name & If(pantalla?.Text.StartsWith("Inutilizar"), " (inutiliza)", ""))
                 If pantalla IsNot Nothing AndAlso Not pantalla.IsDisposed Then pantalla.Close()
             Next
