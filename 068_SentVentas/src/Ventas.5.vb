@@ -77,7 +77,10 @@ Partial Public Class Ventas
 
     ''' <summary>
     ''' Runs the same query as DsRecorrerDescripcion_ANTES and adds the customer's DESCUENTOPERMISO,
-    ''' with 0 when it is null. Callers that read that column need this version.
+    ''' with 0 when it is null. Callers that read that column need this version. The driver and the
+    ''' route are joined outer: insertar writes neither (its CODCHOFER and CODRUTA are left out). The
+    ''' carrier and driver (suppliers) and the vehicle are read as the sales listing of 156 reads them,
+    ''' for the sales screens (Ventas, VentasConsignacion) that show them.
     ''' </summary>
     Public Function DsRecorrerDescripcion(ByVal codigo_de_busqueda As Long, ByVal codigo_empresa As Long) As DataSet
         ser = New BD.ABD
@@ -125,7 +128,12 @@ Partial Public Class Ventas
               "ISNULL(PD.CODPEDIDO, 0) AS CODPEDIDO, " &
               "V.ENTREGADO, " &
               "ISNULL('PEDIDO ' + (RTRIM(TCP.NUMTIPOCOMPRO) + ' - Nº ' + RTRIM(PD.NUMPEDIDO)), 'SIN PEDIDO') AS NUMPEDIDO, " &
-              "V.CUOTAS " &
+              "V.CUOTAS, " &
+              "ISNULL(V.CODPROVEEDOR1,0) AS CODPROVEEDOR1, ISNULL(V.CODPROVEEDOR2,0) AS CODPROVEEDOR2, ISNULL(V.MARCAVEHICULO,'') AS MARCAVEHICULO, ISNULL(V.CHAPAVEHICULO,'') AS CHAPAVEHICULO, " &
+              "ISNULL((SELECT RTRIM(PR.NUMPROVEEDOR) FROM PROVEEDOR PR WHERE V.CODPROVEEDOR1=PR.CODPROVEEDOR), '') AS NUMPROVEEDOR1, " &
+              "ISNULL((SELECT RTRIM(PR.NUMPROVEEDOR) FROM PROVEEDOR PR WHERE V.CODPROVEEDOR2=PR.CODPROVEEDOR), '') AS NUMPROVEEDOR2, " &
+              "ISNULL((SELECT (RTRIM(PR.APELLIDO)+' ' + RTRIM(PR.NOMBRE)) FROM PROVEEDOR PR WHERE V.CODPROVEEDOR1=PR.CODPROVEEDOR), '') AS DESPROVEEDOR1, " &
+              "ISNULL((SELECT (RTRIM(PR.APELLIDO)+' ' + RTRIM(PR.NOMBRE)) FROM PROVEEDOR PR WHERE V.CODPROVEEDOR2=PR.CODPROVEEDOR), '') AS DESPROVEEDOR2 " &
               "FROM VENTAS V " &
               "INNER JOIN CLIENTES C ON V.CODCLIENTE = C.CODCLIENTE " &
               "INNER JOIN MONEDA M ON V.CODMONEDA = M.CODMONEDA " &
@@ -134,8 +142,8 @@ Partial Public Class Ventas
               "INNER JOIN TIPOCOMPROBANTE TC ON V.CODCOMPROBANTE = TC.CODCOMPROBANTE " &
               "INNER JOIN CONDICIONPAGO CP ON V.CODCONDICION = CP.CODCONDICION " &
               "INNER JOIN TIPOLISTA TL ON V.CODLISTA = TL.CODLISTA " &
-              "INNER JOIN CHOFERES CH ON V.CODCHOFER = CH.CODCHOFER " &
-              "INNER JOIN RUTAS R ON V.CODRUTA = R.CODRUTA " &
+              "LEFT OUTER JOIN CHOFERES CH ON V.CODCHOFER = CH.CODCHOFER " &
+              "LEFT OUTER JOIN RUTAS R ON V.CODRUTA = R.CODRUTA " &
               "INNER JOIN USUARIO U ON U.CODUSUARIO = V.CODUSUARIO " &
               "LEFT OUTER JOIN PEDIDO PD ON PD.CODPEDIDO = V.CODPEDIDO " &
               "LEFT OUTER JOIN TIPOCOMPROBANTE TCP ON TCP.CODCOMPROBANTE = PD.CODCOMPROBANTE " &

@@ -10,8 +10,9 @@ Partial Public Class Ventas
     ''' <summary>
     ''' Saves the sale as the full insertar does (its number, lines, stock and instalments, the
     ''' point of issue's last number moved on), with no cash collection, no order (no line comes from one) and no stock check
-    ''' (the screen checks the branch's stock line by line). The carrier, the vehicle and the machine's
-    ''' branch are not stored: the sale has no place for them.
+    ''' (the screen checks the branch's stock line by line). The carrier, the driver and the vehicle are
+    ''' written after it (VENTAS.CODPROVEEDOR1, CODPROVEEDOR2, MARCAVEHICULO, CHAPAVEHICULO), where the
+    ''' screens read them back; the machine's branch is not stored.
     ''' </summary>
     Public Function insertar(ByVal codcondicion As Long, ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Integer,
                              ByVal codCliente As Long, ByVal codComprobante As Integer, ByVal numVenta As String, ByVal fechaVenta As Date, ByVal cotizacion1 As String,
@@ -25,10 +26,25 @@ Partial Public Class Ventas
             detalles = detalles.Copy()
             detalles.Columns.Add(New DataColumn("LINEAPEDIDO", GetType(Long)) With {.DefaultValue = 0L})
         End If
-        Return insertar(codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, numVenta, fechaVenta, cotizacion1, cotizacion2, total_exenta,
+        Dim codVenta As Long = insertar(codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, numVenta, fechaVenta, cotizacion1, cotizacion2, total_exenta,
                         total_gravada, total_iva, total_descuento, porcendescuento, codvendedor, estado, tipoVenta, detalles, detcobranza, modalidad, codigo_ip, tipoprecio,
                         "", codigo_ip, codCompro, "0", "0", 0, codcondicion, 0, codchofer, "", "0", "", "", 0, "0", formaCobro, New DataTable, New DataTable, New DataTable,
                         "0", "1", recuperarTimbrado(codSucursal, codCompro, codigo_ip, codEmpresa), "0", "0", "0", "0")
+        If codVenta <> 0 Then
+            Dim cn As SqlConnection = ser.Abrir()
+            Try
+                Dim transporte As New SqlCommand("UPDATE VENTAS SET CODPROVEEDOR1 = @TRANSPORTISTA, CODPROVEEDOR2 = @CHOFER, MARCAVEHICULO = @MARCA, CHAPAVEHICULO = @CHAPA WHERE CODVENTA = @CODVENTA", cn)
+                transporte.Parameters.AddWithValue("@TRANSPORTISTA", codtransportista)
+                transporte.Parameters.AddWithValue("@CHOFER", codchofer)
+                transporte.Parameters.AddWithValue("@MARCA", If(marcavehiculo, ""))
+                transporte.Parameters.AddWithValue("@CHAPA", If(chapavehiculo, ""))
+                transporte.Parameters.AddWithValue("@CODVENTA", codVenta)
+                transporte.ExecuteNonQuery()
+            Finally
+                ser.Cerrar(cn)
+            End Try
+        End If
+        Return codVenta
     End Function
 
     ''' <summary>The sale's header, as the full Anular and eliminar take it.</summary>

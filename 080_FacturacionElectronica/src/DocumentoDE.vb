@@ -126,7 +126,8 @@ Public MustInherit Class DocumentoDE
         fn.putInfo(DatosMonedaFactura.condicionTipoCambio, Cabecera, "condicionTipoCambio")
         fn.putInfo(DatosMonedaFactura.monedaCodigo, Cabecera, "monedaCodigo")
         fn.putInfo(DatosMonedaFactura.tipoCambio, Cabecera, "tipoCambio")
-        documento.datosMonedaFactura = DatosMonedaFactura
+        ' A remission note has no currency (its view gives none, nor does NotaRemision hold it).
+        If Cabecera.Table.Columns.Contains("monedaCodigo") Then documento.datosMonedaFactura = DatosMonedaFactura
 
         Dim DatosReceptor As New ComprobanteDE.DatosReceptor()
         For Each campo As String In {"codCliente", "razonSocialReceptor", "nombreFantasiaReceptor", "direccionReceptor", "telefonoReceptor", "mailReceptor",

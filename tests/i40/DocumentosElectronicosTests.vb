@@ -1,11 +1,12 @@
 Imports System.Data.SqlClient
+Imports System.IO
 Imports System.Reflection
 Imports Stock
 Imports Xunit
 
 <CollectionDefinition("I40DocumentosElectronicos")>
 Public Class I40DocumentosElectronicosCollection
-    Implements ICollectionFixture(Of SqlServerFixture), ICollectionFixture(Of ServicioFacturacionFixture)
+    Implements ICollectionFixture(Of SqlServerFixture), ICollectionFixture(Of ServicioFacturacionFixture), ICollectionFixture(Of ServiciosFixture)
 End Class
 
 ''' <summary>
@@ -14,16 +15,20 @@ End Class
 ''' the timbrado 16540032), sent by batch from formFacturacionElectronica as its example starts it,
 ''' and what follows: a rejection shown in Ver
 ''' Pendientes FE, its cancellation (Anular Venta), the voiding of a rejected one (Inutilizar Venta)
-''' and the credit note of Devolucion de Venta. Customer 40's RUC has the right check digit, 41's not.
+''' the credit note of Devolucion de Venta, the remission note of Remisión (REE) and Ventas' Correo, whose
+''' mail reaches the mail server's stand-in. Customer 40's RUC has the right check digit, 41's not.
 ''' </summary>
 <Collection("I40DocumentosElectronicos")>
 Public Class DocumentosElectronicosTests
 
     Private ReadOnly servidor As SqlServerFixture
+    Private ReadOnly correo As String
 
-    Public Sub New(ByVal servidor As SqlServerFixture, ByVal servicio As ServicioFacturacionFixture)
+    Public Sub New(ByVal servidor As SqlServerFixture, ByVal servicio As ServicioFacturacionFixture, ByVal servicios As ServiciosFixture)
         Me.servidor = servidor
+        correo = Path.Combine(servicios.Carpeta, "correo")
         Valor("UPDATE CONFIGURACIONDE SET URL = '" & servicio.Url & "' WHERE CODEMPRESA = 1")
+        Valor("UPDATE CONFIGURACION_EMAIL SET PUERTO = " & servicios.PuertoCorreo)
         FacturacionElectronica.Configuracion.config = Nothing
         If CLng(Valor("SELECT COUNT(*) FROM PRODUCTOS WHERE CODPRODUCTO = 401")) > 0 Then Return
         For Each sql As String In {
@@ -31,8 +36,13 @@ Public Class DocumentosElectronicosTests
             "INSERT INTO COTIZACION (CODMONEDA, CODEMPRESA, FECHAMOVIMIENTO, FACTORVENTA, FACTORCOBRO) VALUES (1, 1, @HOY, 1, 1), (2, 1, @HOY, 1, 1)",
             "INSERT INTO IVA (CODIVA, CODEMPRESA, NUMIVA, DESIVA, PORCENTAJEIVA, COHEFICIENTE, PRIORIDAD) VALUES (15, 1, '10', 'IVA 10', 10, 1.1, 1)",
             "INSERT INTO DESCUENTOPRODUCTO (CODDESCUENTO, CODEMPRESA, NUMDESCUENTO, PORCENTAJEDESCUENTO) VALUES (15, 1, '0', 0)",
-            "INSERT INTO TIPOCOMPROBANTE (CODCOMPROBANTE, CODEMPRESA, NUMTIPOCOMPRO, DESCOMPROBANTE, ELECTRONICO, VENTAS) VALUES (40, 1, 'FE', 'FACTURA ELECTRONICA', 1, 1), (41, 1, 'NCE', 'NOTA DE CREDITO ELECTRONICA', 1, 0)",
-            "INSERT INTO DETPC (IP, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, RANGO1, RANGO2, ULTIMO, NROTIMBRADO, SERIE, IMPRESORA) VALUES ('001', 1, 1, 40, 1, 9999999, 41, '16540032', '', ''), ('001', 1, 1, 41, 1, 9999999, 7, '16540032', '', '')",
+            "INSERT INTO TIPOCOMPROBANTE (CODCOMPROBANTE, CODEMPRESA, NUMTIPOCOMPRO, DESCOMPROBANTE, ELECTRONICO, VENTAS, REMISION) VALUES (40, 1, 'FE', 'FACTURA ELECTRONICA', 1, 1, 0), (41, 1, 'NCE', 'NOTA DE CREDITO ELECTRONICA', 1, 0, 0), (42, 1, 'REE', 'NOTA DE REMISION ELECTRONICA', 1, 0, 1)",
+            "INSERT INTO DETPC (IP, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, RANGO1, RANGO2, ULTIMO, NROTIMBRADO, SERIE, IMPRESORA) VALUES ('001', 1, 1, 40, 1, 9999999, 41, '16540032', '', ''), ('001', 1, 1, 41, 1, 9999999, 7, '16540032', '', ''), ('001', 1, 1, 42, 1, 9999999, 3, '16540032', '', '')",
+            "INSERT INTO CHOFERES (CODCHOFER, CODEMPRESA, NUMCHOFER, DESCHOFER) VALUES (40, 1, '40', 'LUIS')",
+            "INSERT INTO VEHICULOS (CODVEHICULO, CODEMPRESA, NUMVEHICULO, DESVEHICULO, CODCHOFER) VALUES (40, 1, '40', 'CAMION', 40)",
+            "INSERT INTO RESPONSABLECOSTO (CODRESPONSABLECOSTO, CODEMPRESA, NUMRESPONSABLECOSTO, DESRESPONSABLECOSTO) VALUES (1, 1, '1', 'EMISOR')",
+            "INSERT INTO RESPONSABLEREMISION (CODRESPONSABLEREMISION, CODEMPRESA, NUMRESPONSABLEREMISION, DESRESPONSABLEREMISION) VALUES (1, 1, '1', 'EMISOR')",
+            "INSERT INTO CONDICIONNEGOCIACION (CODCONDICIONNEGOCIACION, CODEMPRESA, NUMCONDICIONNEGOCIACION, DESCONDICIONNEGOCIACION) VALUES (1, 1, 'DAP', 'ENTREGADO EN LUGAR')",
             "INSERT INTO SUCURSAL_COB (CODSUCURSALCOB, CODEMPRESA, NUMSUCURSALCOB, DESSUCURSALCOB, CODSUCURSAL, ESTABLECIMIENTO, PUNTO_EXPEDICION) VALUES (40, 1, '1', 'CAJA 1', 1, '001', '001')",
             "INSERT INTO CONDICIONPAGO (CODCONDICION, CODEMPRESA, NUMCONDICION, DESCONDICION, PLAZO, MODALIDADPAGO) VALUES (1, 1, '1', 'CONTADO', 0, 0)",
             "INSERT INTO TIPOLISTA (CODLISTA, CODEMPRESA, NUMLISTA, DESLISTA, CODMONEDA) VALUES (0, 1, '0', 'LISTA', 1)",
@@ -274,7 +284,6 @@ Public Class DocumentosElectronicosTests
                                                   Escribir(d.TextBox3, "NCE")
                                                   Escribir(d.txtSucursalCob, "1")
                                                   Escribir(d.TextBox2, "40")
-                                                  Escribir(d.TextBox8, "FE")
                                                   Escribir(d.TextBox7, Numero(codVenta))
                                                   Escribir(d.TextBox9, "401")
                                                   Escribir(d.TxtMoneda3, "1")
@@ -289,6 +298,73 @@ Public Class DocumentosElectronicosTests
             xml.LoadXml(CStr(Valor("SELECT DE.XML_FIRMADO FROM DEVOLUCIONDE DE INNER JOIN DEVOLUCION D ON D.CODDEVOLUCION = DE.CODDEVOLUCION WHERE D.CODVENTA = " & codVenta)))
             Assert.Equal(CStr(Valor("SELECT CDC FROM VENTASDE WHERE CODVENTA = " & codVenta)),
                          xml.SelectSingleNode("//documentosAsociados/electronicos/cdcDocumentoReferenciado").InnerText)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Ventas' Correo on the approved sale, brought back with Último: the invoice (its PDF and signed
+    ''' XML) is mailed to the customer through the mail settings that the start loads.
+    ''' </summary>
+    <Fact>
+    Public Sub Correo_EnviaLaVentaAprobadaAlCliente()
+        Using New Cultura("es-PY")
+            Dim codVenta = Vender("40")
+            EnviarPorLote(codVenta)
+            Dim cdc = CStr(Valor("SELECT CDC FROM VENTASDE WHERE CODVENTA = " & codVenta))
+            Dim mostrada = ""
+            Sesion.Abrir()
+            GetType(Principal).GetMethod("CargarConfiguracionFacturacionElectronica", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+            Sesion.Pulsar("ShowRoomToolStripMenuItem",
+                          Sub(f) Respondiendo(Sub()
+                                                  Dim v = CType(f, Ventas)
+                                                  v.cmdUltimo.PerformClick()
+                                                  mostrada = v.TextBox4.Text
+                                                  v.cmdenviarmail.PerformClick()
+                                                  Esperar(Function() Mensaje(cdc) IsNot Nothing)
+                                              End Sub, f))
+            Principal.MDI.Dispose()
+            Assert.Equal(Numero(codVenta), mostrada)
+            Assert.Contains("To: ana@correo.example", Mensaje(cdc))
+            Assert.Contains("filename=XML_" & cdc & ".xml", Mensaje(cdc))
+        End Using
+    End Sub
+
+    ''' <summary>The message of the mail server's stand-in that names the CDC, or Nothing.</summary>
+    Private Function Mensaje(ByVal cdc As String) As String
+        If Not Directory.Exists(correo) Then Return Nothing
+        Return Directory.GetFiles(correo).Select(Function(m) File.ReadAllText(m)).FirstOrDefault(Function(m) m.Contains(cdc))
+    End Function
+
+    ''' <summary>
+    ''' Movimientos > Remisión of the approved sale with the electronic remission note REE (its
+    ''' panel's responsibles, terms and reason typed in): the note is sent as it is saved and approved.
+    ''' </summary>
+    <Fact>
+    Public Sub LaNotaDeRemisionElectronica_DeRemision_QuedaAprobada()
+        Using New Cultura("es-PY")
+            Dim codVenta = Vender("40")
+            EnviarPorLote(codVenta)
+            Dim estado = "SELECT MAX(DE.ESTADOSET) FROM REMISIONDE DE INNER JOIN REMISION R ON R.CODREMISION = DE.CODREMISION WHERE R.CODVENTA = " & codVenta
+            Sesion.Abrir()
+            Sesion.Pulsar("RemisiónToolStripMenuItem",
+                          Sub(f) Respondiendo(Sub()
+                                                  Dim r = CType(f, EntregaMercaderiaRemisionCOPIA2)
+                                                  Escribir(r.TextBox3, "FE")
+                                                  Escribir(r.TextBox4, Numero(codVenta))
+                                                  Escribir(r.TextBox32, "40")
+                                                  Escribir(r.TextBox37, "1")
+                                                  r.CheckBox1.Checked = True
+                                                  For Each dato In {(r.TxtResponsablecosto, "1"), (r.TxtResponsableremision, "1"), (r.TxtCondicionnegociacion, "DAP"), (r.TxtMotivoemision, "1")}
+                                                      Escribir(dato.Item1, dato.Item2)
+                                                  Next
+                                                  r.cmdGrabar.PerformClick()
+                                                  Esperar(Function() Not IsDBNull(Valor(estado)))
+                                              End Sub, f,
+                                              Sub(d)
+                                                  If TypeOf d Is ConfirmarEntrega Then CType(d, ConfirmarEntrega).TextBox2.Text = Numero(codVenta)
+                                              End Sub))
+            Principal.MDI.Dispose()
+            Assert.Equal("Aprobado", CStr(Valor(estado)))
         End Using
     End Sub
 

@@ -3,7 +3,7 @@ Namespace Stock
 ''' The boxes of the remission panel (PanelFE) that its files leave unjoined, as its copy
 ''' (EntregaMercaderiaRemisionCOPIA22) handles them: '*' searches the responsible for the cost, the
 ''' responsible for the remission and the condition of negotiation, Enter moves on, and leaving a box
-''' puts the row's code in its Tag, which BtnAceptar requires.
+''' (the reason of issue too) puts the row's code in its Tag, which BtnAceptar and saving require.
 ''' </summary>
 Partial Public Class EntregaMercaderiaRemisionCOPIA2
 
@@ -33,6 +33,11 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
 
     Private Sub TxtCondicionnegociacion_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles TxtCondicionnegociacion.Validated
         Mensaje(sentFuncion.validacion_codigo_tabla_dependiente(cmdGrabar, TxtCondicionnegociacion, LblCondicionnegociacion, "CODCONDICIONNEGOCIACION", "CONDICIONNEGOCIACION", "DESCONDICIONNEGOCIACION", "NUMCONDICIONNEGOCIACION", EmpCodigo))
+    End Sub
+
+    ''' <summary>The reason of issue, which saving requires of an electronic note (its Tag), by its number in MOTIVOEMISION.</summary>
+    Private Sub TxtMotivoemision_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles TxtMotivoemision.Validated
+        Mensaje(sentFuncion.validacion_codigo_tabla_dependiente(cmdGrabar, TxtMotivoemision, LblMotivoemision, "CODMOTIVOEMISION", "MOTIVOEMISION", "DESMOTIVOEMISION", "NUMMOTIVOEMISION", EmpCodigo))
     End Sub
 
     ''' <summary>Enter goes to the next box; '*' searches the table (COD/DES/NUM + its name) and is not typed.</summary>

@@ -105,3 +105,11 @@ CREATE TABLE SUCURSAL_COB (
     CODSUCURSAL NUMERIC(18,0)
 )
 GO
+
+-- The sale's carrier and driver (suppliers) and vehicle, which the sales screens save and read back
+-- (Ventas, VentasConsignacion; the sales listing of 156 reads them too).
+CREATE TABLE VENTAS (
+    CODVENTA NUMERIC(18,0) NOT NULL,
+    CODPROVEEDOR1 NUMERIC(18,0), CODPROVEEDOR2 NUMERIC(18,0), MARCAVEHICULO VARCHAR(50), CHAPAVEHICULO VARCHAR(20)
+)
+GO
