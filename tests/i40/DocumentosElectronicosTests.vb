@@ -303,7 +303,7 @@ Public Class DocumentosElectronicosTests
 
     ''' <summary>
     ''' Ventas' Correo on the approved sale, brought back with Último: the invoice (its PDF and signed
-    ''' XML) is mailed to the customer through the mail settings that the start loads.
+    ''' XML) is mailed to the customer through the mail settings that the start loads, with no box.
     ''' </summary>
     <Fact>
     Public Sub Correo_EnviaLaVentaAprobadaAlCliente()
@@ -311,11 +311,11 @@ Public Class DocumentosElectronicosTests
             Dim codVenta = Vender("40")
             EnviarPorLote(codVenta)
             Dim cdc = CStr(Valor("SELECT CDC FROM VENTASDE WHERE CODVENTA = " & codVenta))
-            Dim mostrada = ""
+            Dim mostrada = "", avisos As List(Of String) = Nothing
             Sesion.Abrir()
             GetType(Principal).GetMethod("CargarConfiguracionFacturacionElectronica", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
             Sesion.Pulsar("ShowRoomToolStripMenuItem",
-                          Sub(f) Respondiendo(Sub()
+                          Sub(f) avisos = Respondiendo(Sub()
                                                   Dim v = CType(f, Ventas)
                                                   v.cmdUltimo.PerformClick()
                                                   mostrada = v.TextBox4.Text
@@ -324,6 +324,7 @@ Public Class DocumentosElectronicosTests
                                               End Sub, f))
             Principal.MDI.Dispose()
             Assert.Equal(Numero(codVenta), mostrada)
+            Assert.Empty(avisos) ' no error box of the mail's task
             Assert.Contains("To: ana@correo.example", Mensaje(cdc))
             Assert.Contains("filename=XML_" & cdc & ".xml", Mensaje(cdc))
         End Using
