@@ -23,6 +23,9 @@ Partial Public Class transferencia
         If codigo <> 0 Then
             Remision(codigo, codTipoCliente, Nothing, nroTimbrado, motivoTraslado, fechaExpedicion, codCiudad, codDepartamento, codCiudadLlegada,
                      codDepartamentoLlegada, kilometros, serie, inicioValidez, establecimiento, puntoExpedicion)
+            ' DETPC.ULTIMO keeps the voucher's sequence, the number after the branch and the point of issue, to which the screen adds one for the next.
+            Tabla("UPDATE DETPC SET ULTIMO = @ULTIMO WHERE IP = @IP AND CODEMPRESA = @EMPRESA AND CODSUCURSAL = @SUCURSAL AND CODCOMPROBANTE = @COMPROBANTE", "@ULTIMO", Val(Mid(numero_transferencia, Len(establecimiento & puntoExpedicion) + 1)),
+                  "@IP", codigo_ip, "@EMPRESA", codigo_empresa, "@SUCURSAL", codigo_sucursal, "@COMPROBANTE", codigo_comprobante)
         End If
         Return codigo
     End Function

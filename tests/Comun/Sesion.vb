@@ -75,7 +75,7 @@ Public Module Sesion
                         ElseIf dialogo Is Nothing Then
                             dialogo = abierto
                             enDialogo?.Invoke(abierto)
-                            abierto.Close()
+                            If abierto.Visible Then abierto.Close() ' unless enDialogo closed it: Mono would validate its boxes again
                             ' Mono validates every box on closing: a bound box that its data refuses keeps the dialog open.
                             If abierto.Visible Then abierto.DialogResult = DialogResult.Cancel
                         End If

@@ -238,7 +238,7 @@ Public Class TablasTests
             Dim p = CType(Sesion.Pulsar("CuentaProductoSucursalToolStripMenuItem"), CuentaProductoSucursal)
             Escribir(p.TextBox1, "6101", p.TextBox3)
             Assert.Equal("AZUCAR", p.Label2.Text)
-            Escribir(p.TextBox3, "1", p.TextBox4)
+            Escribir(p.TextBox3, "001", p.TextBox4)
             Escribir(p.TextBox4, "1.1.01", p.TextBox5)
             p.cmdGrabar.PerformClick()
             Assert.Equal("11|", Valor("SELECT CAST(CUENTAMERCADERIA AS VARCHAR(5)) + '|' + ISNULL(CAST(CUENTACOSTO AS VARCHAR(5)), '') FROM CUENTASUCURSAL WHERE CODPRODUCTO = 61 AND CODSUCURSAL = 1"))

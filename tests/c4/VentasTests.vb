@@ -103,7 +103,7 @@ Public Class VentasTests
                 pantalla.ShowDialog()
             End Using
         End Using
-        Assert.Equal($"1|GS|1|1|{Now:dd/MM/yyyy}", visto)
+        Assert.Equal($"001|GS|1|1|{Now:dd/MM/yyyy}", visto)
     End Sub
 
     ''' <summary>Runs the control's own handler of that event (OnValidated, OnClick ...), as leaving or clicking it does.</summary>
@@ -175,7 +175,7 @@ Public Class VentasTests
         Using pantalla As New DevolucionCompra
             Mostrar(pantalla, Sub() visto = $"{pantalla.TextBox11.Text}|{pantalla.TextBox11.Tag}|{pantalla.TextBox6.Text}|{pantalla.TextBox6.Tag}|{pantalla.TxtMoneda1.TxtMonedaBase}|{pantalla.Label7.Text}")
         End Using
-        Assert.Equal("1|1|GS|1|1|ADMIN", visto)
+        Assert.Equal("001|1|GS|1|1|ADMIN", visto)
     End Sub
 
 End Class

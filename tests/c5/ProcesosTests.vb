@@ -38,7 +38,7 @@ Public Class ProcesosTests
             Dim r = CType(Sesion.Pulsar("ActualizarPrecioDeVentaDeProductosToolStripMenuItem"), RangodeComprobantes)
             r.cmdNuevo.PerformClick()
             r.TextBox1.Text = "10.0.0.52" : r.TextBox2.Text = "CAJA52" : r.TextBox3.Text = "Caja 52"
-            Validar(r.TextBox4, "1")
+            Validar(r.TextBox4, "001")
             r.cmdGrabar.PerformClick()
             Validar(r.TextBox5, "T52")
             r.TextBox6.Text = "1" : r.TextBox7.Text = "500" : r.TextBox10.Text = "12345678" : r.Fecha2.Text = "31/12/2030"
@@ -172,7 +172,7 @@ Public Class ProcesosTests
         Using New Cultura("es-PY")
             Sesion.Abrir()
             Dim v = CType(Sesion.Pulsar("VerificaciónProductosToolStripMenuItem"), Verificacion)
-            Validar(v.TextBox2, "1")
+            Validar(v.TextBox2, "001")
             Respondiendo(Sub() v.cmdVerificar.PerformClick())
             Assert.Equal(0D, CDec(Sql(db, "SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 59")))
         End Using

@@ -120,7 +120,7 @@ Public Class InformesStockTests
     <InlineData("ResumenPorCuentaContableToolStripMenuItem2", "MERCADERIAS C6|1210", Nothing)>
     Public Sub CadaInforme_MuestraLasFilasDeSusDocumentos(ByVal item As String, ByVal esta As String, ByVal noEsta As String, Optional ByVal sucursal As String = Nothing)
         Using New Cultura("es-PY")
-            Dim informe = Mostrar(item, Sub(pantalla) If sucursal IsNot Nothing Then pantalla.Controls.Find(sucursal, True).Single.Text = "1")
+            Dim informe = Mostrar(item, Sub(pantalla) If sucursal IsNot Nothing Then pantalla.Controls.Find(sucursal, True).Single.Text = "001")
             Assert.NotNull(informe)
             Assert.Contains(informe, Function(f) f.Contains(esta))
             If noEsta IsNot Nothing Then Assert.DoesNotContain(informe, Function(f) f.Contains(noEsta))

@@ -144,7 +144,7 @@ Public Class RemisionTests
                             Escribir(pantalla.TextBox4, "0010010000015")
                             pendientes = String.Join(";", CType(pantalla.dgDetalle.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) $"{r("Codigo")}|{r("CantidadVentas")}|{r("Pendientes")}"))
                             Escribir(pantalla.TextBox32, "151")
-                            Escribir(pantalla.TextBox37, "1")
+                            Escribir(pantalla.TextBox37, "001")
                             pantalla.CheckBox1.Checked = True
                             pantalla.cmdGrabar.PerformClick()
                             siguiente = pantalla.TextBox29.Text

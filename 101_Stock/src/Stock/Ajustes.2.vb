@@ -94,6 +94,7 @@ Partial Public Class Ajustes
         TextBox3.Text = ""
         TextBox4.Text = ""
         TextBox5.Text = ""
+        TextBox6.Tag = 0 ' no currency yet: the decimals' lookup of a company with no adjustment reads it
         TextBox7.Text = ""
         TextBox8.Text = ""
         TextBox9.Text = ""

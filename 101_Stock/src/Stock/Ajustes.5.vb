@@ -365,6 +365,8 @@ Partial Public Class Ajustes
         End Select
     End Sub
     Private Sub Ajustes_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        ' Mono validates every box on closing and cancels it when one refuses, as the line's boxes bound to the last product do once the line is cleared: the screen closes all the same.
+        e.Cancel = False
 
         Dim Ruta As String = System.Reflection.Assembly.GetExecutingAssembly().Location
 

@@ -205,6 +205,8 @@ Partial Public Class DevolucionCompra
     ''' hold them.
     ''' </summary>
     Private Sub _Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        ' Mono validates every box on closing and cancels it when one refuses, as the VAT total's box does once a save clears it (its cleared binding to the saved return still listens): the screen closes all the same.
+        e.Cancel = False
         Dim myAssembly As Assembly = Assembly.GetExecutingAssembly()
         Dim dirprogramLocation As String
         dirprogramLocation = myAssembly.Location
@@ -267,6 +269,8 @@ Partial Public Class DevolucionCompra
         TextBox7.Text = ""
         ' Tags are reset to 0, not left empty, so that later CType(Tag, Long) conversions still
         ' succeed on a blank record.
+        TextBox2.Tag = 0
+        TextBox3.Tag = 0
         TextBox7.Tag = 0
         TextBox8.Text = ""
         TextBox8.Tag = 0

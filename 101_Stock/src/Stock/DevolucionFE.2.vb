@@ -85,6 +85,8 @@ Partial Public Class DevolucionFE
     ''' that are absent are never created, so those colours are not stored.
     ''' </summary>
     Private Sub _Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        ' Mono validates every box on closing and cancels it when one refuses, as the hidden code box does once Nuevo empties it (its cleared binding to the list still listens): the screen closes all the same.
+        e.Cancel = False
         Dim _Ensamblado As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly
         Dim Ruta As String = _Ensamblado.Location
         Dim Carpeta As String = Ruta

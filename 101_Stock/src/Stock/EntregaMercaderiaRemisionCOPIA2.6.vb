@@ -13,12 +13,6 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
 
     Private Sub TextBox37_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox37.Validated
 
-        ' An empty box is asked for before the lookup, which cannot find an empty number (NUMSUCURSAL is numeric).
-        If TextBox37.Text.Trim.Length = 0 Then
-            Mensaje("Debe ingresar el Punto de Entrega.")
-            TextBox37.Focus()
-            Exit Sub
-        End If
         ' Tag holds the branch code found for the typed branch number, and 0 is treated as not
         ' found. On success every detail row's Sucursal column is overwritten with the typed
         ' number, not with the code.
@@ -33,6 +27,12 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
             End If
         Else
             Mensaje("No existe el Punto de Entrega ingresado para este tipo de Comprobante.")
+            TextBox37.Focus()
+            Exit Sub
+        End If
+        ' This empty check runs only after the lookup above has succeeded.
+        If TextBox37.Text.Trim.Length = 0 Then
+            Mensaje("Debe ingresar el Punto de Entrega.")
             TextBox37.Focus()
             Exit Sub
         End If

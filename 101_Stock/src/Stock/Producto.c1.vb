@@ -29,6 +29,11 @@ Partial Public Class Producto
         VerificarDatos()
     End Sub
 
+    Private Sub Producto_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        ' Mono validates every box on closing and cancels it when one refuses, as the VAT box does once Nuevo empties it (its cleared binding to the default VAT still listens): the screen closes all the same.
+        e.Cancel = False
+    End Sub
+
     Private Sub Salir(ByVal sender As Object, ByVal e As KeyPressEventArgs)
         ' Escape closes the screen (KeyPreview is on).
         If Asc(e.KeyChar) = 27 Then Me.Close()

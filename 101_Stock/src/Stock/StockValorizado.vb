@@ -314,7 +314,7 @@ Partial Public Class StockValorizado
 
         Finally
             ' A rate of zero is treated the same as no rate.
-            If TxtMoneda1.Text = 0 Or TxtMoneda1.Text = "" Then
+            If TxtMoneda1.Text = "" OrElse TxtMoneda1.Text = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & Fecha1.FechaCadena & " , por favor ingrese una")
             End If
 

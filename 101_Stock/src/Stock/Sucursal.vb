@@ -120,6 +120,8 @@ Partial Public Class Sucursal
     ''' as "0", so a minimized window reopens Normal.
     ''' </summary>
     Private Sub Sucursal_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        ' Mono validates every box on closing and cancels it when one refuses, as the hidden code box does once Nuevo empties it (its cleared binding to the list still listens): the screen closes all the same.
+        e.Cancel = False
         Dim MyAssembly As Reflection.Assembly
         ' Asignar el assembly a una variable para utilizar después 
         MyAssembly = Reflection.Assembly.GetExecutingAssembly

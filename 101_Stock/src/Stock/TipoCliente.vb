@@ -578,6 +578,8 @@ Partial Public Class TipoCliente
     ''' must already be present in the file.
     ''' </summary>
     Private Sub TipoCliente_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        ' Mono validates every box on closing and cancels it when one refuses, as the hidden code box does once Nuevo empties it (its cleared binding to the list still listens): the screen closes all the same.
+        e.Cancel = False
         Dim MiEnsamblado As System.Reflection.Assembly
         Dim MiPath As String
 
