@@ -151,19 +151,25 @@ Public Class MovimientosVentasTests
     End Sub
 
     ''' <summary>
-    ''' Ventas started with Nuevo and closed with no line entered (no product's VAT rate yet) closes and leaves the main window.
+    ''' Ventas opened and closed, and started with Nuevo and closed with no line entered (no product's VAT rate yet), closes with no
+    ''' message and leaves the main window.
     ''' </summary>
     <Fact>
     Public Sub Venta_NuevaSinLineas_SeCierraYDejaLaVentanaPrincipal()
         Using New Cultura("es-PY")
             Sesion.Abrir()
-            Dim abierta As Boolean
-            Sesion.Pulsar("ShowRoomToolStripMenuItem", Sub(f) Respondiendo(f, Sub()
-                                                                                CType(f, Ventas).cmdNuevo.PerformClick()
-                                                                                f.Close()
-                                                                                abierta = f.Visible
-                                                                            End Sub, Nothing))
-            Assert.False(abierta)
+            For Each nuevo In {False, True}
+                Dim abierta As Boolean, avisos As List(Of String) = Nothing
+                Sesion.Pulsar("ShowRoomToolStripMenuItem", Sub(f)
+                                                               If nuevo Then Respondiendo(f, Sub() CType(f, Ventas).cmdNuevo.PerformClick(), Nothing)
+                                                               avisos = Respondiendo(f, Sub()
+                                                                                            f.Close()
+                                                                                            abierta = f.Visible
+                                                                                        End Sub, Nothing)
+                                                           End Sub)
+                Assert.False(abierta)
+                Assert.Empty(avisos)
+            Next
             Assert.True(Principal.MDI.Visible)
             Principal.MDI.Dispose()
         End Using

@@ -342,6 +342,10 @@ Public Sub Configuraciones()
         Next
 
     End Sub
+''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
 Private Sub Ventas_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' Mono validates every box on closing and cancels it when one refuses, as a box's cleared binding to the last product does: the screen closes all the same.
         e.Cancel = False
