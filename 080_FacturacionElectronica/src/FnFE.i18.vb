@@ -41,13 +41,14 @@ Namespace Global.FnFE
         End Function
 
         ''' <summary>
-        ''' The company's documents of the table dated between desde and hasta that have not gone to
-        ''' the authority yet (no CDC in the answer table): their code and number.
+        ''' The company's documents of the table dated between desde and hasta, of an electronic voucher type and not
+        ''' voided, that have not gone to the authority yet (no CDC in the answer table): their code and number, as
+        ''' Ver Pendientes FE's view takes them.
         ''' </summary>
         Public Function GetSinEnviar(ByVal datosTabla As DatosTabla, ByVal desde As Date, ByVal hasta As Date) As DataTable Implements IDataSource.GetSinEnviar
             Dim d = datosTabla
-            Return Tabla("SELECT T." & d.campoCodigo & ", T." & d.campoNumero & " FROM " & d.nombreTabla & " T LEFT JOIN " & d.nombreTablaDE & " R ON R." & d.campoCodigo & " = T." & d.campoCodigo &
-                         " WHERE T.CODEMPRESA = @EMPRESA AND T." & d.campoFecha & " >= @DESDE AND T." & d.campoFecha & " < @HASTA AND ISNULL(R.CDC, '') = '' ORDER BY T." & d.campoNumero,
+            Return Tabla("SELECT T." & d.campoCodigo & ", T." & d.campoNumero & " FROM " & d.nombreTabla & " T INNER JOIN TIPOCOMPROBANTE C ON C.CODCOMPROBANTE = T.CODCOMPROBANTE LEFT JOIN " & d.nombreTablaDE & " R ON R." & d.campoCodigo & " = T." & d.campoCodigo &
+                         " WHERE C.ELECTRONICO = 1 AND ISNULL(T.ESTADO, 0) <> 1 AND T.CODEMPRESA = @EMPRESA AND T." & d.campoFecha & " >= @DESDE AND T." & d.campoFecha & " < @HASTA AND ISNULL(R.CDC, '') = '' ORDER BY T." & d.campoNumero,
                          New SqlParameter("@EMPRESA", Global.FacturacionElectronica.Configuracion.EmpCodigo), New SqlParameter("@DESDE", desde.Date), New SqlParameter("@HASTA", hasta.Date.AddDays(1)))
         End Function
 

@@ -41,7 +41,8 @@ Public Class DocumentosElectronicosTests
             "INSERT INTO COTIZACION (CODMONEDA, CODEMPRESA, FECHAMOVIMIENTO, FACTORVENTA, FACTORCOBRO) VALUES (1, 1, @HOY, 1, 1), (2, 1, @HOY, 1, 1)",
             "INSERT INTO IVA (CODIVA, CODEMPRESA, NUMIVA, DESIVA, PORCENTAJEIVA, COHEFICIENTE, PRIORIDAD) VALUES (15, 1, '10', 'IVA 10', 10, 1.1, 1)",
             "INSERT INTO DESCUENTOPRODUCTO (CODDESCUENTO, CODEMPRESA, NUMDESCUENTO, PORCENTAJEDESCUENTO) VALUES (15, 1, '0', 0)",
-            "INSERT INTO TIPOCOMPROBANTE (CODCOMPROBANTE, CODEMPRESA, NUMTIPOCOMPRO, DESCOMPROBANTE, ELECTRONICO, VENTAS, REMISION) VALUES (40, 1, 'FE', 'FACTURA ELECTRONICA', 1, 1, 0), (41, 1, 'NCE', 'NOTA DE CREDITO ELECTRONICA', 1, 0, 0), (42, 1, 'REE', 'NOTA DE REMISION ELECTRONICA', 1, 0, 1)",
+            "INSERT INTO TIPOCOMPROBANTE (CODCOMPROBANTE, CODEMPRESA, NUMTIPOCOMPRO, DESCOMPROBANTE, ELECTRONICO, VENTAS, REMISION) VALUES (40, 1, 'FE', 'FACTURA ELECTRONICA', 1, 1, 0), (41, 1, 'NCE', 'NOTA DE CREDITO ELECTRONICA', 1, 0, 0), (42, 1, 'REE', 'NOTA DE REMISION ELECTRONICA', 1, 0, 1), (43, 1, 'CON', 'CONTADO', 0, 1, 0)",
+            "INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMVENTA, FECHAVENTA, CODCLIENTE) VALUES (1, 1, 1, 43, '0010020000001', @HOY, 40)",
             "INSERT INTO DETPC (IP, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, RANGO1, RANGO2, ULTIMO, NROTIMBRADO, SERIE, IMPRESORA) VALUES ('001', 1, 1, 40, 1, 9999999, 41, '16540032', '', ''), ('001', 1, 1, 41, 1, 9999999, 7, '16540032', '', ''), ('001', 1, 1, 42, 1, 9999999, 3, '16540032', '', '')",
             "INSERT INTO CHOFERES (CODCHOFER, CODEMPRESA, NUMCHOFER, DESCHOFER) VALUES (40, 1, '40', 'LUIS')",
             "INSERT INTO VEHICULOS (CODVEHICULO, CODEMPRESA, NUMVEHICULO, DESVEHICULO, CODCHOFER) VALUES (40, 1, '40', 'CAMION', 40)",
@@ -197,7 +198,7 @@ Public Class DocumentosElectronicosTests
 
     ''' <summary>
     ''' The sale saved through Ventas, sent from the example's window, is approved: its CDC (its
-    ''' number in it) and the signed XML with the range's timbrado, both lines and the total stored.
+    ''' number in it) and the signed XML with the range's timbrado, both lines and the total stored; a sale of a voucher type that is not electronic is not sent.
     ''' </summary>
     <Fact>
     Public Sub LaVentaElectronica_EnviadaDesdeLaVentana_QuedaAprobada()
@@ -214,6 +215,7 @@ Public Class DocumentosElectronicosTests
             Assert.Equal("16540032", factura.SelectSingleNode("datosTimbrado/numeroTimbrado").InnerText)
             Assert.Equal({"YERBA", "AZUCAR"}, factura.SelectNodes("itemsOperacion/items/descripcionItem").Cast(Of Xml.XmlNode).Select(Function(n) n.InnerText))
             Assert.Equal(7000D, CDec(factura.SelectSingleNode("camposTotales/totalPagar").InnerText))
+            Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM VENTASDE WHERE CODVENTA = 1"))) ' today's cash sale, of a voucher type that is not electronic, is not sent
 
         End Using
     End Sub
