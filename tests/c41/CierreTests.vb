@@ -106,10 +106,11 @@ Public Class CierreTests
 
     ''' <summary>
     ''' Movimientos > Transferencia de Productos: two transfers of a product to branch 002 take the range's numbers
-    ''' one after the other (0010010000001, 0010010000002), and the screen closes with its destination box empty.
+    ''' one after the other (0010010000001, 0010010000002), and the screen closes with its destination and vehicle boxes empty, with no message.
     ''' </summary>
     <Fact>
     Public Sub Transferencia_DosTraslados_TomanNumerosSeguidos_YLaPantallaSeCierra()
+        Dim mensajes As New List(Of String)
         Using New Cultura("es-PY")
             Assert.False(Abierta("TransferenciaToolStripMenuItem",
                                  Sub(f)
@@ -122,11 +123,12 @@ Public Class CierreTests
                                          Linea(t, "411", "1")
                                          t.cmdGrabar.PerformClick()
                                      Next
-                                 End Sub))
+                                 End Sub, mensajes))
             Assert.True(Principal.MDI.Visible)
             Principal.MDI.Dispose()
         End Using
         Assert.Equal("0010010000001|0010010000002", CStr(Valor("SELECT MIN(RTRIM(NUMTRANSFERENCIA)) + '|' + MAX(RTRIM(NUMTRANSFERENCIA)) FROM TRANFERENCIA")))
+        Assert.DoesNotContain(mensajes, Function(m) m.Contains("vehículo")) ' closing asks nothing of the empty vehicle box
     End Sub
 
     ''' <summary>

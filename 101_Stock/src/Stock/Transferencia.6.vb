@@ -474,6 +474,11 @@ Partial Public Class Transferencia
         End If
     End Sub
 
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
+
     ''' <summary>
     ''' Saves the window preferences into ElriVo.xml next to the executable. The file must exist
     ''' and contain configuration/Usuario with add nodes carrying key and value. The maximized state
