@@ -14,6 +14,11 @@ Public Module Sesion
     ''' <summary>Opens the session and shows a new main window (Principal.MDI).</summary>
     Public Function Abrir() As MDIStock2
         If Principal.MDI IsNot Nothing Then Principal.MDI.Dispose()
+        ' The screens' awaits resume on this test's thread, as on Main's: Mono's context posts them to the control it made on the first
+        ' thread that made one, and an async test run before may have left the tests on another thread, where nothing pumps them.
+        Dim aqui As New Control
+        aqui.CreateControl()
+        GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)?.SetValue(Nothing, aqui)
         Principal.NumSistemas = "2"
         Principal.Entrar = 1
         Principal.EmpCodigo = 1 : Principal.EmpDescripcion = "EMPRESA"

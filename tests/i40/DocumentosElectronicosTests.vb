@@ -26,11 +26,6 @@ Public Class DocumentosElectronicosTests
 
     Public Sub New(ByVal servidor As SqlServerFixture, ByVal servicio As ServicioFacturacionFixture, ByVal servicios As ServiciosFixture)
         Me.servidor = servidor
-        ' The screens' awaits resume on this test's thread, whose messages Esperar pumps: Mono's context posts them to the control it made on
-        ' the first thread that made one, and an async test run before may have left the tests on another thread.
-        Dim aqui As New Control
-        aqui.CreateControl()
-        GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", BindingFlags.NonPublic Or BindingFlags.Static)?.SetValue(Nothing, aqui)
         correo = Path.Combine(servicios.Carpeta, "correo")
         Valor("UPDATE CONFIGURACIONDE SET URL = '" & servicio.Url & "' WHERE CODEMPRESA = 1")
         Valor("UPDATE CONFIGURACION_EMAIL SET PUERTO = " & servicios.PuertoCorreo)

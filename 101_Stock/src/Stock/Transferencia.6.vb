@@ -486,8 +486,6 @@ Partial Public Class Transferencia
     ''' it.
     ''' </summary>
     Private Sub Transferencia_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        ' Mono validates every box on closing and cancels it when one refuses, as the hidden discount box's binding to the last product does once its line is cleared: the screen closes all the same.
-        e.Cancel = False
         Dim miEnsamblado As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
         Dim Location As String = miEnsamblado.Location
         Dim rutaEjecutable As String = Location

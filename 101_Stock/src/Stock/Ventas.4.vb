@@ -347,8 +347,6 @@ Public Sub Configuraciones()
         Return Validate()
     End Function
 Private Sub Ventas_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        ' Mono validates every box on closing and cancels it when one refuses, as a box's cleared binding to the last product does: the screen closes all the same.
-        e.Cancel = False
 
         Dim asm As Assembly = Assembly.GetExecutingAssembly()
         Dim ap As String = asm.Location
