@@ -14,7 +14,7 @@ BEGIN
         PRODUCTO1, PRODUCTO2, PRODUCTO3, PRODUCTO4, PRODUCTO5, COLOR1, COLOR2, COLOR3, COLOR4, COLOR5, COLOR6, COLOR7, COLOR8, COLOR9, COLOR10,
         TAMANO1, TAMANO2, TAMANO3, TAMANO4, TAMANO5, TAMANO6, CONCOMPRAS, CONVENTAS, CONCAJA, CONCOBROS, CONPAGOS, CONBANCOS, CONDEVO, CONTRANSFER,
         CONAJUSTE, CONTARJE, CONNDEBITO, CONNCREDITO, CONRETENPRO, CONRETENCLI, CUEDIFCAMPAGO, CUEDIFCAMCOBRO, FORMATOCUENTA, CODPOLLO, CODPOLLITO)
-    VALUES (1, 1, 1, 2, 0, 2, 'dd/MM/yyyy', 1, 1, 1,
+    VALUES (1, 1, 1, 2, 2, 2, 'dd/MM/yyyy', 1, 1, 1,
         'Familia', 'Linea', 'Rubro', 'Producto 4', 'Producto 5', 'Black', 'Black', 'Black', 'Black', 'Black', 'Black', 'Black', 'Black', 'Black', 'Black',
         '8', '8', '8', '8', '8', '8', '0', '0', '0', '0', '0', '0', '0', '0',
         '0', '0', '0', '0', '0', '0', '0', '0', '#.#.#.##.###', 0, 0)

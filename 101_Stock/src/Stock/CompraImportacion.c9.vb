@@ -357,7 +357,9 @@ Partial Public Class CompraImportacion
         Dim f As DataRow = datos.Rows(0)
         TextBox10.Text = f("DESPRODUCTO") & ""
         TextBox10.Tag = f("CODMONEDA")
-        TxtMoneda4.TextoSQL(f("ULTIMOCOSTO") & "")
+        CotizacionMonedaProducto()
+        ' Its last cost in the purchase's currency: 4.620 guaraníes are 0,63 at 7.300 a dollar.
+        TxtMoneda4.TextoSQL(If(IsDBNull(f("ULTIMOCOSTO")), "", CStr(f("ULTIMOCOSTO") / Cambio())))
         TxtMoneda17.TextoSQL(f("PORCENTAJEIVA") & "")
         TxtMoneda20.TextoSQL(f("COHEFICIENTE") & "")
         TxtMoneda28.TextoSQL(f("COSTOPP") & "")
@@ -391,11 +393,11 @@ Partial Public Class CompraImportacion
             Exit Sub
         End If
         Importes()
-        ' The new average cost: the stock at the master's average cost plus what is bought at its cost.
+        ' The new average cost, in the product's currency: the stock at the master's average cost plus what is bought at its cost.
         Dim stock As Decimal = Math.Max(TxtMoneda27.ValorDecimal, 0)
         Dim cantidad As Decimal = TxtMoneda3.ValorDecimal
-        TxtMoneda25.TextoSQL((stock * TxtMoneda28.ValorDecimal + cantidad * TxtMoneda4.ValorDecimal) / (stock + cantidad))
-        MakeDataSet(actualizarStock)
+        TxtMoneda25.TextoSQL((stock * TxtMoneda28.ValorDecimal + cantidad * TxtMoneda4.ValorDecimal * Cambio()) / (stock + cantidad))
+        MakeDataSet(actualizarStock, Cambio())
         MakeDataStyle()
         dgDetalle.DataSource = detCompra
         dgDetalle.CurrentCell = New DataGridCell(detCompra.Rows.Count - 1, 0)
@@ -405,8 +407,12 @@ Partial Public Class CompraImportacion
         TextBox9.Focus()
     End Sub
 
-    ''' <summary>The line of the entry boxes, its amounts as the shown text that SentCompras reads, and the VAT that the taxed amount includes.</summary>
-    Private Sub MakeDataSet(ByVal stock As Integer)
+    ''' <summary>
+    ''' The line of the entry boxes, its amounts as the shown text that SentCompras reads, and the VAT that the taxed amount includes.
+    ''' cambio (Cambio) takes its last cost into the product's currency, and its average cost (TxtMoneda25, in the product's currency)
+    ''' back into the purchase's as its factor.
+    ''' </summary>
+    Private Sub MakeDataSet(ByVal stock As Integer, Optional ByVal cambio As Decimal = 1)
         Dim poriva As Decimal = TxtMoneda17.ValorDecimal
         Dim coeficiente As Decimal = If(TxtMoneda20.ValorDecimal = 0, 1, TxtMoneda20.ValorDecimal)
         Dim iva As Decimal = If(poriva = 0, 0, Math.Round(TxtMoneda6.ValorDecimal / coeficiente * poriva / 100, candecimales))
@@ -418,14 +424,14 @@ Partial Public Class CompraImportacion
         fila("Cantidad") = TxtMoneda3.Text
         fila("CostoBruto") = TxtMoneda4.Text
         fila("Costo") = TxtMoneda4.Text
-        fila("UltimoCosto") = TxtMoneda4.Text
+        fila("UltimoCosto") = CStr(TxtMoneda4.ValorDecimal * cambio)
         fila("Exenta") = TxtMoneda5.Text
         fila("Gravada") = TxtMoneda6.Text
         fila("PorIva") = TxtMoneda17.Text
         fila("Coheficiente") = TxtMoneda20.Text
         fila("Iva") = iva.ToString("N" & candecimales)
-        fila("FactorPromedio") = If(TxtMoneda25.Text = "", "0", TxtMoneda25.Text)
-        fila("Costopp") = fila("FactorPromedio")
+        fila("FactorPromedio") = CStr(TxtMoneda25.ValorDecimal / cambio)
+        fila("Costopp") = CStr(TxtMoneda25.ValorDecimal)
         fila("CostoPPMaestro") = If(TxtMoneda28.Text = "", "0", TxtMoneda28.Text)
         fila("sugemayo") = "0"
         fila("sugedeta") = "0"
@@ -597,6 +603,12 @@ Partial Public Class CompraImportacion
             TxtMoneda15.TextoSQL("1")
         End Try
     End Sub
+
+    ''' <summary>A unit of the purchase's currency (TextBox6.Tag, its rate in TxtMoneda1) in the product's (TextBox10.Tag, its rate in TxtMoneda15): 7.300 guaraníes a dollar; 1 in the product's own currency or with no rate.</summary>
+    Private Function Cambio() As Decimal
+        If Val(TextBox10.Tag & "") = Val(TextBox6.Tag & "") Or TxtMoneda1.ValorDecimal = 0 Or TxtMoneda15.ValorDecimal = 0 Then Return 1
+        Return TxtMoneda1.ValorDecimal / TxtMoneda15.ValorDecimal
+    End Function
 
     ''' <summary>Every product of the lines takes a share (PORCENTAJE, 0 until given) of the expense in TextBox16.</summary>
     Private Sub AgregarGastoProducto()
