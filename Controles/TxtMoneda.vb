@@ -40,6 +40,25 @@ Namespace TxtMoneda
             End Set
         End Property
 
+        Private _contextoPropio As BindingContext
+
+        ''' <summary>
+        ''' The screens copy a value into a box by binding its Text and clearing the binding at once,
+        ''' also into hidden boxes that no container holds (Ventas' TxtMoneda24). A binding copies
+        ''' through the box's BindingContext, its container's, and a box with none copies nothing: such
+        ''' a box has one of its own until a container holds it.
+        ''' </summary>
+        Public Overrides Property BindingContext As BindingContext
+            Get
+                If Parent IsNot Nothing OrElse MyBase.BindingContext IsNot Nothing Then Return MyBase.BindingContext
+                If _contextoPropio Is Nothing Then _contextoPropio = New BindingContext
+                Return _contextoPropio
+            End Get
+            Set(ByVal value As BindingContext)
+                MyBase.BindingContext = value
+            End Set
+        End Property
+
         ''' <summary>The value behind Text, as SQL takes it.</summary>
         Public Property TxtMonedaBase As String = "0"
 

@@ -559,8 +559,9 @@ Partial Public Class Ventas
         detPrecio = dsPrecio.Tables("Table")
 
         ' Price passes run from most to least specific: client type + currency + priority, then
-        ' client type + currency, then the two reference currencies, then any currency. Setting
-        ' banPrecio to 5 makes this the last pass. If no row matches, pv stays 0.
+        ' client type + currency, then the two reference currencies, then any currency. The first
+        ' row that matches is the price: banPrecio = 5 makes this the last pass and Exit For leaves
+        ' the rows. If no row matches, pv stays 0.
         banPrecio = 1
         Do While banPrecio <= 5
             For i = 0 To detPrecio.Rows.Count - 1
@@ -569,11 +570,13 @@ Partial Public Class Ventas
                         If detPrecio.Rows(i)("codtipocliente") = codcliente And detPrecio.Rows(i)("codmoneda") = TextBox6.Tag And detPrecio.Rows(i)("codprioridad") = TextBox14.Tag Then
                             pv = detPrecio.Rows(i)("precioventa")
                             banPrecio = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i)("codtipocliente") = codcliente And detPrecio.Rows(i)("codmoneda") = TextBox6.Tag Then
                             pv = detPrecio.Rows(i)("precioventa")
                             banPrecio = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i)("codtipocliente") = codcliente And detPrecio.Rows(i)("codmoneda") = TextBox15.Tag Then
@@ -590,6 +593,7 @@ Partial Public Class Ventas
                             ' raises DivideByZeroException.
                             pv = precio_venta_Precio / CambioVtaRef
                             banPrecio = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i)("codtipocliente") = codcliente And detPrecio.Rows(i)("codmoneda") = TextBox16.Tag Then
@@ -600,6 +604,7 @@ Partial Public Class Ventas
                             pv = 0
                             pv = precio_venta_Precio / CambioVtaRef
                             banPrecio = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(i)("codtipocliente") = codcliente Then
@@ -621,6 +626,7 @@ Partial Public Class Ventas
                             pv = precio_venta_Precio * cotizacionVtaDownload
                             pv = pv / CambioVtaRef
                             banPrecio = 5
+                            Exit For
                         End If
                 End Select
             Next
