@@ -11,7 +11,7 @@ End Class
 ''' The price that Ventas (Movimientos > Ventas > Show Room) offers for a product typed into a guaraní sale,
 ''' from the PRECIO rows of the customer's type: GS and US (the configuration's two currencies) and RS, the
 ''' dollar at 7.300 and the real at 1.400 today; product 3001 priced 5.500 GS and 0,85 US (in that order),
-''' product 3002 priced 5 RS only; a customer of that type, with a seller and a collector, this machine's (001)
+''' product 3002 priced 5 RS only, product 3003 0,85 US only; a customer of that type, with a seller and a collector, this machine's (001)
 ''' range of credit sales (CRE) and the default carrier (supplier 15).
 ''' </summary>
 <Collection("I47PrecioEnDosMonedas")>
@@ -35,10 +35,10 @@ Public Class PrecioEnDosMonedasTests
             "INSERT INTO TIPOCLIENTE (CODTIPOCLIENTE, CODEMPRESA, NUMTIPOCLIENTE, DESTIPOCLIENTE) VALUES (47, 1, 'CONS', 'CONSUMIDOR')",
             "INSERT INTO CLIENTES (CODCLIENTE, CODEMPRESA, NUMCLIENTE, APELLIDO, NOMBRE, CODTIPOCLIENTE, CODVENDEDOR, CODCOBRADOR, DIASVENCIMIENTO, LIMCREDITO) VALUES (47, 1, '47', 'PEREZ', 'JUAN', 47, 47, 47, 30, 0)",
             "INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, PRODUCTOACTIVO, DESPRODUCTO, CODMONEDA, CODIVA, CODDESCUENTO, ULTIMOCOSTO, COSTOPP, PORCENCOMI) " &
-                "VALUES (3001, 1, '3001', 1, 'YERBA', 1, 47, 47, 500, 500, 0), (3002, 1, '3002', 1, 'AZUCAR', 1, 47, 47, 500, 500, 0)",
-            "INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, CANTIDAD) VALUES (3001, 1, 10), (3002, 1, 10)",
+                "VALUES (3001, 1, '3001', 1, 'YERBA', 1, 47, 47, 500, 500, 0), (3002, 1, '3002', 1, 'AZUCAR', 1, 47, 47, 500, 500, 0), (3003, 1, '3003', 1, 'CAFE', 1, 47, 47, 500, 500, 0)",
+            "INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO, CODSUCURSAL, CANTIDAD) VALUES (3001, 1, 10), (3002, 1, 10), (3003, 1, 10)",
             "INSERT INTO PRECIO (CODPRODUCTO, CODEMPRESA, CODSUCURSAL, CODMONEDA, CODTIPOCLIENTE, PRECIOVENTA) VALUES (3001, 1, 1, 1, 47, 5500)",
-            "INSERT INTO PRECIO (CODPRODUCTO, CODEMPRESA, CODSUCURSAL, CODMONEDA, CODTIPOCLIENTE, PRECIOVENTA) VALUES (3001, 1, 1, 2, 47, 0.85), (3002, 1, 1, 3, 47, 5)"}
+            "INSERT INTO PRECIO (CODPRODUCTO, CODEMPRESA, CODSUCURSAL, CODMONEDA, CODTIPOCLIENTE, PRECIOVENTA) VALUES (3001, 1, 1, 2, 47, 0.85), (3002, 1, 1, 3, 47, 5), (3003, 1, 1, 2, 47, 0.85)"}
             Valor(sql)
         Next
     End Sub
@@ -124,6 +124,16 @@ Public Class PrecioEnDosMonedasTests
     <Fact>
     Public Sub Venta_ProductoConPrecioEnOtraMoneda_OfreceSuPrecioALaCotizacionDelDia()
         Assert.Equal("7.700", PrecioOfrecido("3002"))
+    End Sub
+
+    ''' <summary>
+    ''' Product 3003, priced only in dollars (the configuration's second currency), is offered 0,85 at today's 7.300
+    ''' in a guaraní sale: 6.205, 6.826 with its VAT (the pass of the second currency, whose rate in Ventas is the
+    ''' dollar's in guaraníes).
+    ''' </summary>
+    <Fact>
+    Public Sub Venta_ProductoConPrecioSoloEnDolares_OfreceSuPrecioEnGuaranies()
+        Assert.Equal("6.826", PrecioOfrecido("3003"))
     End Sub
 
 End Class

@@ -602,7 +602,8 @@ Partial Public Class Ventas
                             precio_venta_Precio = detPrecio.Rows(i)("precioventa")
                             CambioVtaRef = TxtMoneda2.Text
                             pv = 0
-                            pv = precio_venta_Precio / CambioVtaRef
+                            ' TxtMoneda2 is MONEDA2's rate in MONEDA1 and TxtMoneda1 the sale's: 0,85 dollars at 7.300 are 6.205 guaraníes.
+                            pv = precio_venta_Precio * CambioVtaRef / CDec(TxtMoneda1.Text)
                             banPrecio = 5
                             Exit For
                         End If
