@@ -56,7 +56,7 @@ Public Class TablasDE
         If conFactura Then
             datos = New DatosTabla("VENTASENTREGAS", "CODENTREGA", "NUMREMISION", 7, "VENTASENTREGADE", "FECHAENTREGA")
         Else
-            datos = New DatosTabla("REMISION", "CODREMISION", "NUMREMISION", 7, "REMISIONDE", "FECHAREMISION")
+            datos = New DatosTabla("REMISION", "CODREMISION", "NUMREMISION", 7, "REMISIONDE", "FECHAENTREGA")
         End If
         datos.conFactura = conFactura
         Return datos

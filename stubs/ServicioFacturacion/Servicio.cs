@@ -10,6 +10,7 @@
 //   POST api/factura       one document {"factura"|"autofactura"|"notaCredito"|"notaDebito"|"notaRemision": ...}
 //   POST api/lote          a batch of them; GET api/lote/{protocol} the batch's answer
 //   GET  api/kude/{cdc}    the printable copy (KuDE, a PDF in base64); GET api/ruc/{ruc} a taxpayer
+//   GET  api/cdc/{cdc}     the document's state (CONFIGURACIONDE.DIRECCIONCDC)
 //   POST eventos/cancelacion, eventos/inutilizacion, eventos/nominacion
 // The invoice lookup of 051_FacturaElectronica: GET api/Consultas/Factura?codigo={cdc or number}.
 // The SOAP service of 089_JalreNix (any path, text/xml): see Soap.cs.
@@ -96,6 +97,7 @@ namespace ServicioFacturacion
                     case "GET api/lote": respuesta = ConsultaLote(argumento, out estado); break;
                     case "GET api/kude": respuesta = Kude(argumento, out estado); break;
                     case "GET api/ruc": respuesta = Ruc(argumento); break;
+                    case "GET api/cdc": respuesta = ConsultaCdc(argumento, out estado); break;
                     case "POST eventos/cancelacion":
                         respuesta = Evento(JObject.Parse(cuerpo)["cancelacionDataList"], e => registro.Cancelar((string)e["cdc"], (string)e["motivo"])); break;
                     case "POST eventos/inutilizacion": respuesta = Evento(JObject.Parse(cuerpo)["inutilizacionNroDeDataList"], e => registro.Inutilizar((JObject)e)); break;
@@ -186,6 +188,20 @@ namespace ServicioFacturacion
             estado = d == null ? 404 : 200;
             if (d == null) return new { message = "CDC inexistente: " + cdc };
             return new { kudeBase64 = Convert.ToBase64String(registro.Kude(d)) };
+        }
+
+        // The state of the document of that CDC as the provider names it (an approved one VERIFICADO),
+        // its batch's protocol, number and receiver; 404 when the CDC is unknown.
+        object ConsultaCdc(string cdc, out int estado)
+        {
+            var d = registro.Buscar(cdc);
+            estado = d == null ? 404 : 200;
+            if (d == null) return new { message = "CDC inexistente: " + cdc };
+            return new
+            {
+                cdc = d.Cdc, estadoFactura = d.Estado == Registro.Aprobado ? "VERIFICADO" : d.Estado, protocoloAutorizacion = d.Protocolo,
+                nroDocumento = d.NumeroImpreso, razonSocialRepector = d.Receptor, mensaje = d.Mensaje
+            };
         }
 
         // The taxpayer of the RUC (its check digit, if given, is left off).

@@ -62,7 +62,7 @@ Public Class DocumentosElectronicosTests
         Next
     End Sub
 
-    Private Function Valor(ByVal sql As String) As Object
+    Friend Function Valor(ByVal sql As String) As Object
         Using cnn As New SqlConnection(servidor.ConnectionString)
             cnn.Open()
             Dim cmd As New SqlCommand(sql, cnn)
@@ -72,19 +72,19 @@ Public Class DocumentosElectronicosTests
     End Function
 
     ''' <summary>Types the text into the box and leaves it: its Validated handlers run.</summary>
-    Private Shared Sub Escribir(ByVal caja As Control, ByVal texto As String)
+    Friend Shared Sub Escribir(ByVal caja As Control, ByVal texto As String)
         caja.Text = texto
         GetType(Control).GetMethod("OnValidated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(caja, {EventArgs.Empty})
         Application.DoEvents()
     End Sub
 
     ''' <summary>The control of that name on a screen of 080, whose controls are Friend there.</summary>
-    Private Shared Function Miembro(Of T)(ByVal pantalla As Object, ByVal nombre As String) As T
+    Friend Shared Function Miembro(Of T)(ByVal pantalla As Object, ByVal nombre As String) As T
         Return CType(pantalla.GetType().GetProperty(nombre, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(pantalla), T)
     End Function
 
     ''' <summary>Waits, the screens' events running and their message boxes answered, until hecho holds (at most 30 s).</summary>
-    Private Shared Sub Esperar(ByVal hecho As Func(Of Boolean))
+    Friend Shared Sub Esperar(ByVal hecho As Func(Of Boolean))
         Dim limite = Now.AddSeconds(30)
         Using reloj As New Timer With {.Interval = 150}
             AddHandler reloj.Tick, Sub()
@@ -101,16 +101,17 @@ Public Class DocumentosElectronicosTests
     End Sub
 
     ''' <summary>
-    ''' Runs accion; each modal form it shows but pantalla is answered once: a message box Yes (No when
-    ''' its text holds no), another form goes to enDialogo and is closed. Returns their texts.
+    ''' Runs accion; each modal form it shows but pantalla is answered once, when it is the topmost (a form
+    ''' under a message box closes only after it): a message box Yes (No when its text holds no), another
+    ''' form goes to enDialogo and is closed. Returns their texts.
     ''' </summary>
-    Private Shared Function Respondiendo(ByVal accion As Action, Optional ByVal pantalla As Form = Nothing, Optional ByVal enDialogo As Action(Of Form) = Nothing,
+    Friend Shared Function Respondiendo(ByVal accion As Action, Optional ByVal pantalla As Form = Nothing, Optional ByVal enDialogo As Action(Of Form) = Nothing,
                                          Optional ByVal no As String = Nothing) As List(Of String)
         Dim textos As New List(Of String), vistos As New HashSet(Of Form) From {pantalla}
         Using reloj As New Timer With {.Interval = 150}
             AddHandler reloj.Tick,
                 Sub()
-                    For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso Not vistos.Contains(x)).ToArray()
+                    For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).Reverse().Take(1).Where(Function(x) Not vistos.Contains(x)).ToArray()
                         vistos.Add(f)
                         Dim texto = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                         textos.Add(If(texto Is Nothing, f.Text, CStr(texto.GetValue(f))))
@@ -135,7 +136,7 @@ Public Class DocumentosElectronicosTests
     ''' Movimientos > Ventas > Show Room: a cash sale with the voucher FE to the customer of 2 YERBA at
     ''' 1.000 and 1 AZUCAR at 5.000; its code.
     ''' </summary>
-    Private Function Vender(ByVal cliente As String) As Long
+    Friend Function Vender(ByVal cliente As String) As Long
         Sesion.Abrir()
         Sesion.Pulsar("ShowRoomToolStripMenuItem",
                       Sub(f) Respondiendo(Sub()
@@ -161,7 +162,7 @@ Public Class DocumentosElectronicosTests
     ''' The example's start, on the session that the login left: the window's Factura > Procesar por
     ''' Lote sends today's unsent invoices, and waits for the authority's answer to the sale.
     ''' </summary>
-    Private Sub EnviarPorLote(ByVal codVenta As Long)
+    Friend Sub EnviarPorLote(ByVal codVenta As Long)
         Dim ventana = FacturacionElectronica.Ejemplo.Ventana()
         Respondiendo(Sub() ventana.Show())
         Respondiendo(Sub() Miembro(Of ToolStripItem)(ventana, "ToolStripMenuItem3").PerformClick(), ventana,
@@ -187,7 +188,7 @@ Public Class DocumentosElectronicosTests
         Return filas
     End Function
 
-    Private Function Numero(ByVal codVenta As Long) As String
+    Friend Function Numero(ByVal codVenta As Long) As String
         Return CStr(Valor("SELECT RTRIM(NUMVENTA) FROM VENTAS WHERE CODVENTA = " & codVenta))
     End Function
 
@@ -348,27 +349,32 @@ Public Class DocumentosElectronicosTests
             Dim codVenta = Vender("40")
             EnviarPorLote(codVenta)
             Dim estado = "SELECT MAX(DE.ESTADOSET) FROM REMISIONDE DE INNER JOIN REMISION R ON R.CODREMISION = DE.CODREMISION WHERE R.CODVENTA = " & codVenta
-            Sesion.Abrir()
-            Sesion.Pulsar("RemisiónToolStripMenuItem",
-                          Sub(f) Respondiendo(Sub()
-                                                  Dim r = CType(f, EntregaMercaderiaRemisionCOPIA2)
-                                                  Escribir(r.TextBox3, "FE")
-                                                  Escribir(r.TextBox4, Numero(codVenta))
-                                                  Escribir(r.TextBox32, "40")
-                                                  Escribir(r.TextBox37, "1")
-                                                  r.CheckBox1.Checked = True
-                                                  For Each dato In {(r.TxtResponsablecosto, "1"), (r.TxtResponsableremision, "1"), (r.TxtCondicionnegociacion, "DAP"), (r.TxtMotivoemision, "1")}
-                                                      Escribir(dato.Item1, dato.Item2)
-                                                  Next
-                                                  r.cmdGrabar.PerformClick()
-                                                  Esperar(Function() Not IsDBNull(Valor(estado)))
-                                              End Sub, f,
-                                              Sub(d)
-                                                  If TypeOf d Is ConfirmarEntrega Then CType(d, ConfirmarEntrega).TextBox2.Text = Numero(codVenta)
-                                              End Sub))
-            Principal.MDI.Dispose()
+            Remitir(codVenta, Function() Not IsDBNull(Valor(estado)))
             Assert.Equal("Aprobado", CStr(Valor(estado)))
         End Using
+    End Sub
+
+    ''' <summary>Movimientos > Remisión of the sale with the note REE (its panel typed in), saved; waits until hecho holds.</summary>
+    Friend Sub Remitir(ByVal codVenta As Long, ByVal hecho As Func(Of Boolean))
+        Sesion.Abrir()
+        Sesion.Pulsar("RemisiónToolStripMenuItem",
+                      Sub(f) Respondiendo(Sub()
+                                              Dim r = CType(f, EntregaMercaderiaRemisionCOPIA2)
+                                              Escribir(r.TextBox3, "FE")
+                                              Escribir(r.TextBox4, Numero(codVenta))
+                                              Escribir(r.TextBox32, "40")
+                                              Escribir(r.TextBox37, "1")
+                                              r.CheckBox1.Checked = True
+                                              For Each dato In {(r.TxtResponsablecosto, "1"), (r.TxtResponsableremision, "1"), (r.TxtCondicionnegociacion, "DAP"), (r.TxtMotivoemision, "1")}
+                                                  Escribir(dato.Item1, dato.Item2)
+                                              Next
+                                              r.cmdGrabar.PerformClick()
+                                              Esperar(hecho)
+                                          End Sub, f,
+                                          Sub(d)
+                                              If TypeOf d Is ConfirmarEntrega Then CType(d, ConfirmarEntrega).TextBox2.Text = Numero(codVenta)
+                                          End Sub))
+        Principal.MDI.Dispose()
     End Sub
 
 End Class
