@@ -127,10 +127,13 @@ Public Class RemisionTests
     ''' Remisión: the sale's voucher and number bring its two lines with all of them pending; delivering
     ''' all of it (the vehicle, its driver and the delivery point given, the sale's last six digits confirmed)
     ''' saves the note with the next number of this PC's remission voucher; the screen opens the next one and
-    ''' closes, the program going on. Anular Remisión finds the note with its search and voids it.
+    ''' closes, the program going on, also with a row in each table of its remission panel's boxes (the reason of issue,
+    ''' the cost's and the remission's responsible, the condition of negotiation). Anular Remisión finds the note with its search and voids it.
     ''' </summary>
     <Fact>
     Public Sub Remision_EntregaLaVentaYAnularLaDejaAnulada()
+        Valor("INSERT INTO MOTIVOEMISION (CODMOTIVOEMISION, NUMMOTIVOEMISION, DESMOTIVOEMISION, CODTIPOMOTIVO, CODEMPRESA) VALUES (1, 1, 'DEVOLUCION', 1, 1); " &
+              "INSERT INTO RESPONSABLECOSTO VALUES (1, 1, '1', 'EMISOR'); INSERT INTO RESPONSABLEREMISION VALUES (1, 1, '1', 'EMISOR'); INSERT INTO CONDICIONNEGOCIACION VALUES (1, 1, '1', 'CONTADO')")
         Using New Cultura("es-PY")
             Sesion.Abrir()
             Venta()

@@ -364,9 +364,11 @@ Partial Public Class Ajustes
                 TextBox7.Focus()
         End Select
     End Sub
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
     Private Sub Ajustes_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        ' Mono validates every box on closing and cancels it when one refuses, as the line's boxes bound to the last product do once the line is cleared: the screen closes all the same.
-        e.Cancel = False
 
         Dim Ruta As String = System.Reflection.Assembly.GetExecutingAssembly().Location
 

@@ -87,6 +87,11 @@ Partial Public Class ComisionPorProducto11
         Next
     End Sub
 
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
+
     ''' <summary>
     ''' Only keys already present in the file are updated and none are added, so a form missing from
     ''' ElriVo.xml never has its state saved. The file is rewritten on every close.

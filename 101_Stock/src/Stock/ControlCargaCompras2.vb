@@ -573,6 +573,11 @@ Partial Public Class ControlCargaCompras2
         Limpiar()
     End Sub
 
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
+
     ''' <summary>Empties the ranges, dates the report today and loads the default currency and its rate.</summary>
     Private Sub Limpiar()
         For Each caja As Control In {txtNumSucursalDesde, txtNumSucursalHasta, TextBox13, TextBox14, TextBox5, TextBox6, TextBox7, TextBox8, TextBox9, TextBox10,

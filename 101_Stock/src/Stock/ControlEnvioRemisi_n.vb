@@ -75,6 +75,10 @@ Partial Class ControlEnvioRemisión
 			End If
 		Next
 	End Sub
+	''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+	Public Overrides Function ValidateChildren() As Boolean
+		Return Validate()
+	End Function
 	''' <summary>
 	''' Only entries that already exist are updated. A key missing from the file is not added, so
 	''' that setting is never saved for this form.

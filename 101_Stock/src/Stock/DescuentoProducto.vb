@@ -110,12 +110,15 @@ Partial Public Class DescuentoProducto
 
     End Sub
 
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
+
     ''' <summary>
     ''' Writes back only keys that already exist in the file. Missing keys are not added.
     ''' </summary>
     Private Sub DescuentoProducto_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        ' Mono validates every box on closing and cancels it when one refuses, as the hidden code box does once Nuevo empties it (its cleared binding to the list still listens): the screen closes all the same.
-        e.Cancel = False
 
         'Salva la configuración del form.
         'Tarea directorio Actual

@@ -199,14 +199,17 @@ Partial Public Class DevolucionCompra
         Nuevo()
     End Sub
 
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
+
     ''' <summary>
     ''' Writes Color1 and Color2 into the same ElriVo.xml entries that Configuraciones reads. Only
     ''' existing "add" nodes with those keys are updated; none are created, so the file must already
     ''' hold them.
     ''' </summary>
     Private Sub _Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        ' Mono validates every box on closing and cancels it when one refuses, as the VAT total's box does once a save clears it (its cleared binding to the saved return still listens): the screen closes all the same.
-        e.Cancel = False
         Dim myAssembly As Assembly = Assembly.GetExecutingAssembly()
         Dim dirprogramLocation As String
         dirprogramLocation = myAssembly.Location

@@ -80,13 +80,15 @@ Partial Public Class DevolucionFE
         Call Nuevo()
         TextBox9.Text = "71"
     End Sub
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
     ''' <summary>
     ''' Writes Color1 and Color2 back into existing "add" entries and saves the whole file. Keys
     ''' that are absent are never created, so those colours are not stored.
     ''' </summary>
     Private Sub _Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        ' Mono validates every box on closing and cancels it when one refuses, as the hidden code box does once Nuevo empties it (its cleared binding to the list still listens): the screen closes all the same.
-        e.Cancel = False
         Dim _Ensamblado As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly
         Dim Ruta As String = _Ensamblado.Location
         Dim Carpeta As String = Ruta

@@ -456,6 +456,11 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
         Next node
     End Sub
 
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
+
     ''' <summary>
     ''' Writes the window state and colours back into the same file on close.
     ''' </summary>

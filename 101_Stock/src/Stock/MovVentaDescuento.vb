@@ -104,6 +104,10 @@ Partial Public Class MovVentaDescuento
             End If
         End While
     End Sub
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
     ''' <summary>
     ''' Updates only entries that already exist in the file and adds none. A form without its keys
     ''' in ElriVo.xml therefore keeps no state. The whole document is saved back on every close.

@@ -91,6 +91,10 @@ Partial Public Class MovimientoVentaComision
             End If
         Next
     End Sub
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
     ''' <summary>
     ''' Writes the current window state and colours back into ElriVo.xml, under the same file and
     ''' node rules as Configuraciones.

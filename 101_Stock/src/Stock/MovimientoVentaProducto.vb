@@ -97,6 +97,11 @@ Partial Public Class MovimientoVentaProducto
         Next
     End Sub
 
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
+
     ''' <summary>
     ''' Writes the same keys back and saves the file on every close. Keys absent from the file are
     ''' not added. Color1 and Color2 hold whatever ColorChanged last recorded.

@@ -29,10 +29,10 @@ Partial Public Class Producto
         VerificarDatos()
     End Sub
 
-    Private Sub Producto_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        ' Mono validates every box on closing and cancels it when one refuses, as the VAT box does once Nuevo empties it (its cleared binding to the default VAT still listens): the screen closes all the same.
-        e.Cancel = False
-    End Sub
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
 
     Private Sub Salir(ByVal sender As Object, ByVal e As KeyPressEventArgs)
         ' Escape closes the screen (KeyPreview is on).

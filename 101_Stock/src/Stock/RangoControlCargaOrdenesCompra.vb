@@ -126,6 +126,11 @@ Partial Public Class RangoControlCargaOrdenesCompra
     Next
   End Sub
 
+  ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+  Public Overrides Function ValidateChildren() As Boolean
+    Return Validate()
+  End Function
+
   ''' <summary>
   ''' Rewrites the same file on every close with the current window state and the colour names held
   ''' in Color1 and Color2. Only keys already present are updated; none are added.

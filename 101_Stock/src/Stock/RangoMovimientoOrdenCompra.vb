@@ -106,6 +106,10 @@ Partial Public Class RangoMovimientoOrdenCompra
             End If
         Next
     End Sub
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
     ''' <summary>
     ''' Updates only "add" entries that already exist and never creates new ones. The whole file is
     ''' saved even when no key matched. This runs on every close, including one triggered by Escape.

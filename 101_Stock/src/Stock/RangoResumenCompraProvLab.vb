@@ -108,6 +108,11 @@ Partial Public Class RangoResumenCompraProvLab
         Next
     End Sub
 
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
+
     ''' <summary>
     ''' Writes back only the keys already present in the file. Nothing is added, so a form without
     ''' entries keeps none. Save rewrites the whole file on every close.

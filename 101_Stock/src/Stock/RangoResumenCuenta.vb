@@ -22,6 +22,11 @@ Partial Public Class RangoResumenCuenta
         Limpiar()
     End Sub
 
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
+
     Private Sub Limpiar()
         TextBox1.Text = "" : TextBox2.Text = "" : Label2.Text = "" : Label4.Text = ""
         TxtConta1.Reset = True : TxtConta2.Reset = True

@@ -108,6 +108,11 @@ Partial Public Class RangoResumenIVA
         End While
     End Sub
 
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
+
     ''' <summary>
     ''' Only "add" entries that already exist are updated. A key that is not in the file is not
     ''' created, and the file is saved back in place.

@@ -100,6 +100,10 @@ Partial Public Class RangoResumenIVAVentaNvo
 
         Next
     End Sub
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
     ''' <summary>
     ''' Writes back only keys already present in the file; nothing is added for a missing key. The
     ''' file is saved every time the form closes.

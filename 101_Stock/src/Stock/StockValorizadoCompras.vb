@@ -89,6 +89,11 @@ Partial Public Class StockValorizadoCompras
         Next
     End Sub
 
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
+
     ''' <summary>
     ''' Only keys already present in the file are updated. Nothing is added, so a form with no
     ''' entries in ElriVo.xml keeps no state between sessions.

@@ -114,14 +114,16 @@ Partial Public Class Sucursal
             End If
         Next
     End Sub
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
     ''' <summary>
     ''' Writes the window state and colours back into the same file on every close. Only existing
     ''' add nodes are updated and none are added. Maximized is stored as "1" and every other state
     ''' as "0", so a minimized window reopens Normal.
     ''' </summary>
     Private Sub Sucursal_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        ' Mono validates every box on closing and cancels it when one refuses, as the hidden code box does once Nuevo empties it (its cleared binding to the list still listens): the screen closes all the same.
-        e.Cancel = False
         Dim MyAssembly As Reflection.Assembly
         ' Asignar el assembly a una variable para utilizar después 
         MyAssembly = Reflection.Assembly.GetExecutingAssembly

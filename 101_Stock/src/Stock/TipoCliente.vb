@@ -573,13 +573,16 @@ Partial Public Class TipoCliente
         Next
     End Sub
 
+    ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
+
     ''' <summary>
     ''' Only add elements that already exist are updated; no nodes are created, so all three keys
     ''' must already be present in the file.
     ''' </summary>
     Private Sub TipoCliente_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        ' Mono validates every box on closing and cancels it when one refuses, as the hidden code box does once Nuevo empties it (its cleared binding to the list still listens): the screen closes all the same.
-        e.Cancel = False
         Dim MiEnsamblado As System.Reflection.Assembly
         Dim MiPath As String
 
