@@ -61,7 +61,7 @@ Public Class PrecioEnDosMonedasTests
 
     ''' <summary>
     ''' Opens Ventas from Show Room, starts a credit sale to customer 47 in guaraníes with Nuevo (its prices with
-    ''' VAT), types the product and leaves its box; returns the price offered, then runs despues on the screen.
+    ''' VAT; its type left at CRE, as Nuevo puts it), types the product and leaves its box; returns the price offered, then runs despues on the screen.
     ''' </summary>
     Private Shared Function PrecioOfrecido(ByVal producto As String, Optional ByVal despues As Action(Of Ventas) = Nothing) As String
         Dim precio As String = Nothing, fallo As Exception = Nothing
@@ -82,7 +82,6 @@ Public Class PrecioEnDosMonedasTests
                                   Try
                                       v.cmdNuevo.PerformClick()
                                       Escribir(v.TextBox2, "47")
-                                      Escribir(v.TextBox3, "CRE")
                                       Escribir(v.TextBox9, producto)
                                       precio = v.TxtMoneda4.Text
                                       despues?.Invoke(v)
@@ -100,7 +99,8 @@ Public Class PrecioEnDosMonedasTests
     ''' <summary>
     ''' Product 3001, priced in guaraníes and in dollars, is offered its guaraní price, 5.500 (6.050 with its 10%
     ''' VAT): the first row that matches (the customer's type and the sale's currency), not the dollar row after
-    ''' it; the line is added at that price and the sale is saved with it as the line's list price.
+    ''' it; the line is added at that price and the sale is saved with it as the line's list price, numbered by the
+    ''' range of its type as Nuevo leaves it (CRE).
     ''' </summary>
     <Fact>
     Public Sub Venta_ProductoConPrecioEnGuaraniesYEnDolares_OfreceElDeGuaranies_YSeGuarda()
@@ -112,7 +112,7 @@ Public Class PrecioEnDosMonedasTests
                                                 v.cmdGrabar.PerformClick()
                                             End Sub)
         Assert.Equal("6.050", precio)
-        Assert.Equal("3001|5500", CStr(Valor("SELECT CONVERT(VARCHAR, CONVERT(INT, D.CODPRODUCTO)) + '|' + CONVERT(VARCHAR, CONVERT(INT, D.PRECIOVENTALISTA)) FROM VENTAS V " &
+        Assert.Equal("0010010000001|3001|5500", CStr(Valor("SELECT V.NUMVENTA + '|' + CONVERT(VARCHAR, CONVERT(INT, D.CODPRODUCTO)) + '|' + CONVERT(VARCHAR, CONVERT(INT, D.PRECIOVENTALISTA)) FROM VENTAS V " &
                                              "INNER JOIN VENTASDETALLE D ON D.CODVENTA = V.CODVENTA WHERE V.CODCLIENTE = 47")))
     End Sub
 

@@ -61,6 +61,7 @@ Partial Public Class Ventas
         TextBox13.Text = 1
         Label19.Text = "" : Label21.Text = "" : DeshabilitarBotones()
         txtNumSucursal_Validated(txtNumSucursal, EventArgs.Empty) ' the branch's parent number that the sale's number begins with
+        TextBox3_Validated(TextBox3, EventArgs.Empty) ' the type's sequence (codcompro) and next number, as leaving its box gives them
         Me.cmdGrabar.Text = "&Grabar" : CheckBox1.Enabled = False : GroupBox7.Enabled = True
         decimalmoneda()
 
