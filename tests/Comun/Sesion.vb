@@ -14,6 +14,9 @@ Public Module Sesion
     ''' <summary>Opens the session and shows a new main window (Principal.MDI).</summary>
     Public Function Abrir() As MDIStock2
         If Principal.MDI IsNot Nothing Then Principal.MDI.Dispose()
+        ' The earlier tests' screens are finalized here, while no screen draws: Mono's finalizer thread frees their drawing
+        ' objects (libgdiplus), which does not bear that beside a screen drawing on the test's thread.
+        GC.Collect() : GC.WaitForPendingFinalizers()
         ' The screens' awaits resume on this test's thread, as on Main's: Mono's context posts them to the control it made on the first
         ' thread that made one, and an async test run before may have left the tests on another thread, where nothing pumps them.
         Dim aqui As New Control
