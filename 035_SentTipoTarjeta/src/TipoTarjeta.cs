@@ -58,11 +58,11 @@ namespace SentTipoTarjeta
             if (Convert.ToDouble(CodCuenta) == 0)
                 CodCuenta = "NULL";
 
-            // Takes the current time as text and parses it back with es-PY formatting. FECGRA is
+            // Takes the current time and writes it as text with es-PY formatting. FECGRA is
             // then sent as that string, not as a DateTime, so the server has to read the day-first
             // format.
-            b = DateTime.Parse( Convert.ToString(DateAndTime.Now),this.formato);
-            strFecha = Convert.ToString(b);
+            b = DateAndTime.Now;
+            strFecha = Convert.ToString(b, this.formato);
            
 
             // The transaction is named so that the Rollback call below can refer to it by that
@@ -199,8 +199,8 @@ namespace SentTipoTarjeta
 
             SqlCommand cmd = cnn.CreateCommand();
 
-            b = DateTime.Parse( Convert.ToString(DateAndTime.Now),formato);
-            strFecha = Convert.ToString(b);
+            b = DateAndTime.Now;
+            strFecha = Convert.ToString(b, formato);
 
             myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "TipoTarjetaModificar");
             cmd.Connection = cnn;
