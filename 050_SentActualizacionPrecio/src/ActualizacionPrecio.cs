@@ -80,7 +80,7 @@ namespace SentActualizacionPrecio
                 Interaction.MsgBox(e.ToString());
                 try
                 {
-                    myTrans.Rollback("actualiza");
+                    if (myTrans.Connection != null) myTrans.Rollback("actualiza");
                 }
                 catch (SqlException ex)
                 {
@@ -91,7 +91,7 @@ namespace SentActualizacionPrecio
                 }
                 return 1000000000 + 1;
             }
-            finally { ser.Cerrar(ref cnn); }
+            finally { ser.Cerrar(ref cnn); ser.Cerrar(ref cnn2); if (this.dr2 != null) this.dr2.Close(); }
         }
         public long actualizaPrecioCambio(long CodEmpresa, string CambioDirecto, int CanDecimales, long codmoneda1, long codmoneda2, string CondicionMoneda = "", string condiciones = "")
         {
@@ -144,7 +144,7 @@ namespace SentActualizacionPrecio
                 }
                 return 1000000000 + 1;
             }
-            finally { ser.Cerrar(ref cnn); }
+            finally { ser.Cerrar(ref cnn); ser.Cerrar(ref cnn2); if (this.dr2 != null) this.dr2.Close(); }
         }
         public SqlDataReader contar(string Sentencia_sql)
         {
@@ -158,7 +158,7 @@ namespace SentActualizacionPrecio
             try
             {
                 cmd = new SqlCommand(sSentencia_sql, acnn);
-                dr = cmd.ExecuteReader();
+                dr = cmd.ExecuteReader(CommandBehavior.CloseConnection);
                 return dr;
             }
             finally
@@ -204,7 +204,7 @@ namespace SentActualizacionPrecio
                 Interaction.MsgBox(e.ToString());
                 try
                 {
-                    myTrans.Rollback("actualiza");
+                    if (myTrans.Connection != null) myTrans.Rollback("actualiza");
                 }
                 catch (SqlException ex)
                 {
@@ -215,7 +215,7 @@ namespace SentActualizacionPrecio
                 }
                 return 1000000000 + 1;
             }
-            finally { ser.Cerrar(ref cnn); }
+            finally { ser.Cerrar(ref cnn); ser.Cerrar(ref cnn2); if (this.dr2 != null) this.dr2.Close(); }
         }
         public long actualizaCostoCambioDirecto(long CodEmpresa, string CambioDirecto, int CanDecimales, long codmoneda1, long codmoneda2, string CondicionMoneda = "", string condiciones = "")
         {
@@ -268,7 +268,7 @@ namespace SentActualizacionPrecio
                 }
                 return 1000000000 + 1;
             }
-            finally { ser.Cerrar(ref cnn); }
+            finally { ser.Cerrar(ref cnn); ser.Cerrar(ref cnn2); if (this.dr2 != null) this.dr2.Close(); }
         }
     }
 }
