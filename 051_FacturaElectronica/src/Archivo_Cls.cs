@@ -12,8 +12,7 @@ namespace FacturaElectronica
             // A new HttpClient is created and disposed on every call.
             using (HttpClient httpClient = new HttpClient())
             {
-                // Any exception, including network and JSON failures, ends up as a returned
-                // message string instead of propagating.
+                // Any exception, including network and JSON failures, propagates to the caller.
                 try
                 {
                     // Construir la URL de tu API con el parámetro
@@ -27,9 +26,8 @@ namespace FacturaElectronica
                     // Realizar la solicitud GET a la API
                     HttpResponseMessage response = await httpClient.GetAsync(urlConParametro);
 
-                    // Any non-success status produces a message string rather than an exception,
-                    // so callers get the same string type on failure as on success and must tell
-                    // the QR text apart from the error text themselves.
+                    // Any non-success status produces an exception, so the returned string is
+                    // only ever the QR text.
                     if (response.IsSuccessStatusCode)
                     {
                         // Leer y manejar la respuesta
@@ -42,13 +40,13 @@ namespace FacturaElectronica
                     else
                     {
                         // Manejar errores en la respuesta
-                        return ("La solicitud a la API falló. Código de estado: " + response.StatusCode);
+                        throw new HttpRequestException("La solicitud a la API falló. Código de estado: " + response.StatusCode);
                     }
                 }
                 catch (Exception ex)
                 {
                     // Manejar otras excepciones
-                    return("Error al consumir la API: " + ex.Message);
+                    throw;
                 }
             }
         }
