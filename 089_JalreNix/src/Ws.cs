@@ -264,12 +264,12 @@ namespace JalreNix
 
                         // This matches only when the ns2:xmlFirmado node was absent, because a
                         // value that is present always comes back wrapped in quotes. The invalid
-                        // response gets logged, but the insert below still runs and stores NULL in
-                        // the header.
+                        // response gets logged and nothing is stored or sent.
                         if (XmlFirmado.Equals("NULL"))
                         {
                             Addlog("-Respuesta Inválida");
                             funcion.InsertarLogEspecial("Respuesta Inválida", body, response.Content, codigo, codtipomov);
+                            return false;
                         }
 
                         Addlog("--Insertando KuDe, CDC, ID y XmlFirmado en la cabecera");
