@@ -130,7 +130,11 @@ namespace Stock
 						}
 						else
 						{
-							SentCierreCaja.VerificarCierre(Principal.NumCaja, Principal.EmpCodigo, Fecha1.FechaCadena, "<=");
+							if (SentCierreCaja.VerificarCierre(Principal.NumCaja, Principal.EmpCodigo, Fecha1.FechaCadena, "<="))
+							{
+								Mensajes("Atención.!!! La Caja " + Principal.NumeroCaja + " ya está cerrada para esa fecha.!");
+								return;
+							}
 						}
 
 						if (decimal.Compare(importeTotal, importeIngresado) > 0)
