@@ -124,6 +124,12 @@ namespace Stock
 			global::System.EventArgs e = default;
 			TextBox2_Validated(RuntimeHelpers.GetObjectValue(sender), e);
 			objDr = sentVentas.ObtenerManoObra(Conversions.ToLong(TextBox39.Tag));
+			if (!objDr.HasRows)
+			{
+				objDr.Close();
+				return;
+			}
+
 			if (objDr.HasRows)
 			{
 				TextBox9.Text = Conversions.ToString(Principal.funcion.Descripcion_Tabla("CODIGOBARRA", "PRODUCTOS", "CODPRODUCTO", Conversions.ToString(Principal.MANOOBRA), Conversions.ToString(Principal.EmpCodigo)));
@@ -174,6 +180,7 @@ namespace Stock
 			objDr = sentVentas.ObtenerPedidosMateriales(Conversions.ToLong(TextBox39.Tag));
 			if (!objDr.HasRows)
 			{
+				objDr.Close();
 				return;
 			}
 
@@ -320,6 +327,10 @@ namespace Stock
 						objDr.Close();
 						CantidadAux = 0m;
 					}
+					else
+					{
+						objDr.Close();
+					}
 
 					continue;
 				}
@@ -346,6 +357,10 @@ namespace Stock
 
 						objDr.Close();
 					}
+					else
+					{
+						objDr.Close();
+					}
 
 					continue;
 				}
@@ -369,6 +384,10 @@ namespace Stock
 							TextBox21.Tag = 0;
 						}
 
+						objDr.Close();
+					}
+					else
+					{
 						objDr.Close();
 					}
 				}
