@@ -75,9 +75,9 @@ namespace Stock {
 							this.TextBox18.Text = "NºRef.Trans.: " + @Variable;
 						}
 						// The loop re-prompts while the reference text equals the bare prefix,
-						// i.e. the user confirmed an empty InputBox. The compare is case-sensitive
-						// against an upper-case prefix, while the stored text uses mixed case.
-						for (string @Vacio = "NºREF.TRANS.: "; Operators.CompareString(this.TextBox18.Text, @Vacio, false) == 0; this.TextBox18.Text = "NºRef.Trans.: " + @Variable) @Variable = Interaction.InputBox("Ingrese el Nro de Referencia de la Transaccion", "", "", -1, -1);
+						// i.e. the user confirmed an empty InputBox. The compare is case-insensitive,
+						// so the prefix matches the stored mixed-case text.
+						for (string @Vacio = "NºREF.TRANS.: "; Operators.CompareString(this.TextBox18.Text, @Vacio, true) == 0; this.TextBox18.Text = "NºRef.Trans.: " + @Variable) @Variable = Interaction.InputBox("Ingrese el Nro de Referencia de la Transaccion", "", "", -1, -1);
 					}
 					if (Operators.CompareString(this.TextBox3.Text, "RC", false) == 0) {
 						string @Variable = "";
@@ -86,8 +86,8 @@ namespace Stock {
 							this.TextBox18.Text = "NºOperacion.: " + @Variable;
 						}
 						// Same re-prompt loop as the GIRC branch, with the operation-number
-						// prefix. The uppercase-versus-mixed-case comparison applies here too.
-						for (string @Vacio = "NºOPERACION.: "; Operators.CompareString(this.TextBox18.Text, @Vacio, false) == 0; this.TextBox18.Text = "NºOperacion.: " + @Variable) @Variable = Interaction.InputBox("Ingrese el Nro de Operación", "", "", -1, -1);
+						// prefix. The case-insensitive comparison applies here too.
+						for (string @Vacio = "NºOPERACION.: "; Operators.CompareString(this.TextBox18.Text, @Vacio, true) == 0; this.TextBox18.Text = "NºOperacion.: " + @Variable) @Variable = Interaction.InputBox("Ingrese el Nro de Operación", "", "", -1, -1);
 					}
 					if (this.detVentas.Rows.Count == 0) {
 						Mensajes("El comprobante número " + this.TextBox4.Text + " no contiene lineas de Detalle ");
