@@ -412,7 +412,7 @@ namespace Stock{
 											break;
 										case "RET":
 											AgregarRetencion();
-											modificarRetencion = true;
+											modificarRetencion = false;
 											break;
 									}
 
@@ -481,7 +481,7 @@ namespace Stock{
 						//'Verificamos si el numero ya fue usado'
 						int i;
 						for (i = 0; i <= dtRetencion.Rows.Count - 1; i++) {
-							if (Conversions.ToBoolean(Operators.AndObject(Operators.CompareObjectEqual(NumRetencion, dtRetencion.Rows[i]["Numero"], false), Operators.CompareObjectNotEqual(dtFormaCobro.Rows[lineaCobro]["LINEA"], dtRetencion.Rows[i]["LINEA"], false)))) {
+							if (Conversions.ToBoolean(Operators.CompareObjectEqual(NumRetencion, dtRetencion.Rows[i]["Numero"], false)) && (!modificarFormaCobro || Conversions.ToBoolean(Operators.CompareObjectNotEqual(dtFormaCobro.Rows[lineaCobro]["LINEA"], dtRetencion.Rows[i]["LINEA"], false)))) {
 								TabControl1.SelectedTab = TabPage1;
 								popup = WinPopup1;
 								Principal.Mensaje("Ya ha ingresado este Número", ref popup);
