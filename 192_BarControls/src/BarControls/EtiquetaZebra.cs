@@ -10,6 +10,7 @@ namespace BarControls
         PrintDocument printDocument;
         List<lines> my_lines;
         float lineHeight = 0;
+        int printIndex = 0;
 
         /// <summary>
         /// lineHeight is a multiplier on each row's own height, so 1.4 adds 40 percent spacing
@@ -73,6 +74,7 @@ namespace BarControls
         public void PrintToPrinter(string printerName)
         {
             printDocument.PrinterSettings.PrinterName = printerName;
+            printIndex = 0;
             printDocument.Print();
         }
         // Event that occurs when printing a page
@@ -84,8 +86,9 @@ namespace BarControls
             // lineHeight.
             float lineHeight_current = e.MarginBounds.Top;
 
-            foreach (lines line in my_lines)
+            while (printIndex < my_lines.Count)
             {
+                lines line = my_lines[printIndex++];
                 foreach (var single_line in line.linedata)
                 {
                     switch (single_line.line_aligment)
@@ -101,8 +104,8 @@ namespace BarControls
                 // moves the cursor down.
                 lineHeight_current += line.nextLineSize * lineHeight;
 
-                // When the cursor reaches the bottom margin another page is requested, but the
-                // next page starts again from the first entry, since no position in my_lines is
+                // When the cursor reaches the bottom margin another page is requested, and the
+                // next page continues from the next entry, since the position in my_lines is
                 // kept between pages.
                 if (lineHeight_current >= e.MarginBounds.Bottom)
                 {
