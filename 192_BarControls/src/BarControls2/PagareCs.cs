@@ -7,8 +7,8 @@ using BarControls;
 namespace BarControls2
 {
     /// <summary>
-    /// Builds one slip per PrintTicket call; count and leftMargin are never reset, so a second
-    /// print on the same instance starts lower on the page.
+    /// Builds one slip per PrintTicket call; count starts again at zero on each page, so a second
+    /// print on the same instance starts at the top of the page.
     /// </summary>
     public class PagareCs
     {
@@ -157,6 +157,7 @@ namespace BarControls2
             // as millimetres only because of this unit.
             e.Graphics.PageUnit = System.Drawing.GraphicsUnit.Millimeter;
             this.gfx = e.Graphics;
+            count = 0;
             // Drawing order sets the vertical order: header, sub-header, footer text, then the
             // invoice list, because each step advances the shared count.
             DrawHeader();
