@@ -231,8 +231,12 @@ namespace WebServices
             else
             {
                 // The element's first child must be a text node, as in <dEst>1</dEst>. An empty
-                // element or one holding child elements throws NullReferenceException.
-                return nodo.ChildNodes[0].Value.ToString();
+                // element or one holding child elements yields null.
+                if (nodo.FirstChild == null || nodo.FirstChild.Value == null)
+                {
+                    return null;
+                }
+                return nodo.FirstChild.Value;
             }
         }
 
