@@ -34,8 +34,8 @@ Public Class CuentasSucursales
         'crear el objeto comando
         command = cnn.CreateCommand
         'definir fecha mediante objeto Date
-        b = Date.Parse(CStr(Now), formato)
-        strFecha = CStr(b)
+        b = Now
+        strFecha = b.ToString(formato)
         'definir la transacción
         tran = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "OFERTA")
         'Inscribir command de transacción al comando
@@ -79,8 +79,8 @@ Public Class CuentasSucursales
         'crear el objeto comando
         command = cnn.CreateCommand
         'definir fecha mediante objeto Date
-        b = Date.Parse(CStr(Now), formato)
-        strFecha = CStr(b)
+        b = Now
+        strFecha = b.ToString(formato)
         'definir la transacción
         tran = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "CUENTASUCURSALVenta")
         'Inscribir command de transacción al comando

@@ -53,8 +53,8 @@ namespace SentActualizacionPrecio
             cmd.Connection = cnn;
             myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "actualiza");
             cmd.Transaction = myTrans;
-            b = DateTime.Parse(DateAndTime.Now.ToString(), formato);
-            strFecha = Convert.ToString(b);
+            b = DateAndTime.Now;
+            strFecha = Convert.ToString(b, formato);
             sql = "";
             sql = "UPDATE PRECIO SET PRECIOVENTA = PRECIOVENTA + round(((PRECIOVENTA * @porcen) / 100)," + Convert.ToString(CanDecimales) + ") FROM PRECIO PC, LINEA L, RUBRO R, PRODUCTOS P WHERE PC.CODEMPRESA = " + Convert.ToString(CodEmpresa) + " AND PC.CODPRODUCTO = P.CODPRODUCTO AND P.CODLINEA = L.CODLINEA AND P.CODRUBRO = R.CODRUBRO ";
             if (CondicionMoneda != "") sql = sql + CondicionMoneda;
@@ -107,8 +107,8 @@ namespace SentActualizacionPrecio
             cmd.Connection = cnn;
             myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "actualiza");
             cmd.Transaction = myTrans;
-            b = DateTime.Parse(DateAndTime.Now.ToString(), formato);
-            strFecha = Convert.ToString(b);
+            b = DateAndTime.Now;
+            strFecha = Convert.ToString(b, formato);
             try
             {
                 sql2 = "";
@@ -179,8 +179,8 @@ namespace SentActualizacionPrecio
             cmd.Connection = cnn;
             myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "actualiza");
             cmd.Transaction = myTrans;
-            b = DateTime.Parse(DateAndTime.Now.ToString(), formato);
-            strFecha = Convert.ToString(b);
+            b = DateAndTime.Now;
+            strFecha = Convert.ToString(b, formato);
             sql = "";
             sql = "UPDATE PRODUCTOS SET " + " COSTOPP  = COSTOPP + round(((COSTOPP * @porcen) / 100)," + Convert.ToString(CanDecimales) + ")," + " COSTOANTERIOR  = COSTOANTERIOR + round(((COSTOANTERIOR * @porcen) / 100)," + Convert.ToString(CanDecimales) + ")," + " ULTIMOCOSTO  = ULTIMOCOSTO + round(((ULTIMOCOSTO * @porcen) / 100)," + Convert.ToString(CanDecimales) + ") FROM LINEA L, RUBRO R, PRODUCTOS P WHERE P.CODEMPRESA = " + Convert.ToString(CodEmpresa) + " AND P.CODLINEA = L.CODLINEA AND P.CODRUBRO = R.CODRUBRO ";
             if (CondicionMoneda != "") sql = sql + CondicionMoneda;
@@ -231,8 +231,8 @@ namespace SentActualizacionPrecio
             cmd.Connection = cnn;
             myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "actualiza");
             cmd.Transaction = myTrans;
-            b = DateTime.Parse(DateAndTime.Now.ToString(), formato);
-            strFecha = Convert.ToString(b);
+            b = DateAndTime.Now;
+            strFecha = Convert.ToString(b, formato);
             try
             {
                 sql2 = "";

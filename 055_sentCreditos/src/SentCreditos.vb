@@ -33,8 +33,8 @@ Public Class SentCreditos
         cmd = cnn.CreateCommand
         Dim codigo As Long
         codigo = sentfuncion.Maximo("codcredito", "Creditos") + 1
-        b = DateTime.Parse(CStr(Now), formato)
-        strFecha = b
+        b = Now
+        strFecha = b.ToString(formato)
         myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "CreditosInsertar")
         cmd.Connection = cnn
         cmd.Transaction = myTrans
@@ -94,8 +94,8 @@ Public Class SentCreditos
         Dim abd As New BD.ABD
         cnn = abd.Abrir
         cmd = cnn.CreateCommand
-        b = DateTime.Parse(CStr(Now), formato)
-        strFecha = b
+        b = Now
+        strFecha = b.ToString(formato)
         myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "CreditosEliminar")
         cmd.Connection = cnn
         cmd.Transaction = myTrans
@@ -146,8 +146,8 @@ Public Class SentCreditos
         Dim abd As New BD.ABD
         cnn = abd.Abrir
         cmd = cnn.CreateCommand
-        b = DateTime.Parse(CStr(Now), formato)
-        strFecha = b
+        b = Now
+        strFecha = b.ToString(formato)
         myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "CreditosModificar")
         cmd.Connection = cnn
         cmd.Transaction = myTrans

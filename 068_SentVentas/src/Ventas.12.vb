@@ -56,8 +56,8 @@ Partial Public Class Ventas
         If codClienteprofesional = 0 Then
             codClienteprofesional = "NULL"
         End If
-        fecha = Date.Parse(CStr(Now), Formato)
-        strFecha = fecha
+        fecha = Now
+        strFecha = fecha.ToString(Formato)
         Dim oTrans As SqlClient.SqlTransaction
         oTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "Comprobanteventas")
         cmd.Connection = cnn

@@ -98,8 +98,8 @@ Partial Public Class Ventas
             codClienteprofesional = "NULL"
         End If
 
-        b = Date.Parse(CStr(Now), formato)
-        strFecha = b
+        b = Now
+        strFecha = b.ToString(formato)
 
         '21-03-2018
 

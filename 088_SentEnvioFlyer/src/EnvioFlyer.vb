@@ -30,8 +30,8 @@ Public Class EnvioFlyer
             codPais = 1
         End If
         ' FECGRA is stored as text built by CStr, so its layout follows the current culture.
-        b = Date.Parse(CStr(Now), formato)
-        strFecha = CStr(b)
+        b = Now
+        strFecha = b.ToString(formato)
         Try
             sql = ""
             sql = "INSERT INTO PAIS(CODPAIS, CODUSUARIO, CODEMPRESA, NUMPAIS, DESPAIS, FECGRA, PRIORIDAD)" & _
@@ -71,8 +71,8 @@ Public Class EnvioFlyer
                        ByVal desPais As String, ByVal Prioridad As String) As Boolean
         cnn = New SqlConnection
         cnn = ser.Abrir
-        b = Date.Parse(CStr(Now), formato)
-        strFecha = CStr(b)
+        b = Now
+        strFecha = b.ToString(formato)
         Try
             sql = ""
             sql = "UPDATE PAIS SET CODUSUARIO = @CODUSUARIO, DESPAIS = @DESPAIS, FECGRA = @FECGRA, PRIORIDAD = @PRIORIDAD WHERE CODPAIS = @CODPAIS"

@@ -104,8 +104,8 @@ Partial Public Class VentasPunto
         If codFactura = 0 Then
             codFactura = 1
         End If
-        b = Date.Parse(CStr(Now), formato)
-        strFecha = b
+        b = Now
+        strFecha = b.ToString(formato)
         Dim transCabDet As SqlClient.SqlTransaction
         ' The name given here is the one Rollback uses below. Every statement runs through
         ' cmdTranVentas, which is bound to this transaction, so the whole sale commits or rolls

@@ -26,8 +26,8 @@ Partial Public Class EntregaMercaderia
         b = CDate(Format(Now, "dd/MM/yyyy"))
         ' strFecha holds the current date and time as text and is sent as FECGRA for every row of
         ' this call.
-        b = Date.Parse(CStr(Now), formato)
-        strFecha = CStr(b)
+        b = Now
+        strFecha = b.ToString(formato)
 
         Dim i As Integer
         Dim codVentaEntrada As Long
@@ -191,8 +191,8 @@ Partial Public Class EntregaMercaderia
         b = CDate(Format(Now, "dd/MM/yyyy"))
         ' The current date and time become strFecha, which is stored as FECGRA on each delivery
         ' row.
-        b = Date.Parse(CStr(Now), formato)
-        strFecha = CStr(b)
+        b = Now
+        strFecha = b.ToString(formato)
 
         Dim version As String
         ' The system version is read once, before the loop, and stored on every delivery row.

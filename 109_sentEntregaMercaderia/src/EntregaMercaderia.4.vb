@@ -361,8 +361,8 @@ Partial Public Class EntregaMercaderia
         cmd.Connection = cnn
         cmd.Transaction = tran
         Try
-            fecha = Date.Parse(CStr(Now), formato)
-            strFecha = CStr(fecha)
+            fecha = Now
+            strFecha = fecha.ToString(formato)
 
             For am = 0 To detalles.Rows.Count - 1
                 codigo = detalles.Rows(am)("Codigo")

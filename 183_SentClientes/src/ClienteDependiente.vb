@@ -292,8 +292,8 @@ ByVal CODRUTA As Long, ByVal codchofer As Long, ByVal codrubroCliente As Long) A
         End If
 
         'Manejo de fecha
-        b = Date.Parse(CStr(Now), formato)
-        strFecha = b
+        b = Now
+        strFecha = b.ToString(formato)
 
         'Lo que se hace a continuacion es controlar la transaccion, conectando y desconectando manualmente, por ser procesos largos.
 

@@ -46,8 +46,8 @@ Partial Public Class Ventas
         ' is sent as DBNull at @PCODCLIENTEPROFESIONAL.
         If codClienteprofesional = 0 Then codClienteprofesional = "NULL"
 
-        fecha = Date.Parse(CStr(Now), formato)
-        strFecha = CDate(fecha)
+        fecha = Now
+        strFecha = fecha.ToString(formato)
         Dim Tran1 As SqlTransaction
         ' The name given here is the one passed to Rollback in the Catch block; both must match.
         Tran1 = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "Comprobanteventas")
