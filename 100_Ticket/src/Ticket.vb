@@ -182,6 +182,7 @@ Public Class Ticket
         ' all use the same unit.
         e.Graphics.PageUnit = GraphicsUnit.Millimeter
         Grafico = e.Graphics
+        contador = 0
         DibujarImagenCabecera()
         DibujarCabecera()
         DibujarCabeceraLinea()
