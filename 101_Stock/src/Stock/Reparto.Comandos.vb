@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Namespace stock
 ''' <summary>
 ''' What this copy of the delivery-run screen (frmReparto) calls and its files do not hold: the
-''' values its reader loops fill, and its toolbar's procedures, as frmReparto.i19 has them (TextBox4
+''' values its reader loops fill, and its toolbar's procedures, as frmReparto has them (TextBox4
 ''' holds the run's code in its Tag, which CargaDetalle and EliminarVenta read).
 ''' </summary>
 Partial Public Class Reparto
