@@ -1,6 +1,6 @@
 -- The counter sales screens (VentasMinoristas, VentasMinoristas2, VentasMinoristas2015,
 -- VentasMinoristasCaja, VentasMayoristas): the tables and columns that their data members
--- (SentVentas.Ventas.i28b) read and write and that no earlier file declares.
+-- (SentVentas.Ventas.Mostrador) read and write and that no earlier file declares.
 
 -- The containers a product is sold in, and those of each sale.
 CREATE TABLE ENVASE (

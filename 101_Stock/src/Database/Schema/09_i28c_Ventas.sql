@@ -1,5 +1,5 @@
 -- The counter sales screens (VentasMinoristas, VentasMinoristasCaja, VentasMayoristas): the columns and
--- tables that their stock check, RUC check and gift cards (SentVentas.Ventas.i28c) read and write.
+-- tables that their stock check, RUC check and gift cards (SentVentas.Ventas.MostradorComplementos) read and write.
 
 -- Whether a product's stock is checked when sold, and whether it is a gift card.
 CREATE TABLE PRODUCTOS (

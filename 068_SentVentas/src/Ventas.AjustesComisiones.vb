@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 
 ''' <summary>
-''' The sales' members that the A-U screens (issue 19) call: the lines of a sale for the cost
+''' The sales' members that the A-U screens call: the lines of a sale for the cost
 ''' centres of Ajustes de Factura, the void with its reason, the sellers' commission runs.
 ''' </summary>
 Partial Public Class Ventas

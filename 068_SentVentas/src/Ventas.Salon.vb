@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The sale as VentasSalon and VentasSalonMayoristas hand it in: its change in the order sales' form
-''' with the sale's code first (its save without the payment's tables is Ventas.i28b's Insertar, whose payment arguments are optional).
+''' with the sale's code first (its save without the payment's tables is Ventas.Mostrador's Insertar, whose payment arguments are optional).
 ''' </summary>
 Partial Public Class Ventas
 

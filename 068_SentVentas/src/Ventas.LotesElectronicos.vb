@@ -1,4 +1,4 @@
-''' <summary>What the batch screens of electronic documents call of the sales (issue 25).</summary>
+''' <summary>What the batch screens of electronic documents call of the sales.</summary>
 Partial Public Class Ventas
 
     ''' <summary>
