@@ -1,5 +1,5 @@
 -- The pharmacy and manual sale screens (VentasFarmacia, VentasFarmaciaManuales, VentasManual): what
--- SentVentas.Ventas.Farmacia and Funcion.i27b read and write beside the counter sale. A table declared in
+-- SentVentas.Ventas.Farmacia and Funcion.Farmacia read and write beside the counter sale. A table declared in
 -- an earlier file gains the columns listed here.
 
 -- The sale's doctor, technical doctor, cost centre, clinic of origin and remark, and its printings.
