@@ -1,5 +1,5 @@
 -- The listings and controls of the screens whose names begin with C: the columns that their
--- reports (SentInformes.Informes.i20) and data members read and that no earlier file declares.
+-- reports (SentInformes.Informes.ControlComisiones) and data members read and that no earlier file declares.
 -- A table declared in an earlier file gains the columns listed here.
 
 CREATE TABLE VENTAS (

@@ -1,5 +1,5 @@
 -- The sales screens from VariacionPrecioCantidad to VentasManual: the tables and columns that their
--- reports (SentInformes.Informes.i27) and data members read and that no earlier file declares.
+-- reports (SentInformes.Informes.TicketsVentas) and data members read and that no earlier file declares.
 -- A table declared in an earlier file gains the columns listed here.
 
 -- The cashiers' shifts that a sale is made in.

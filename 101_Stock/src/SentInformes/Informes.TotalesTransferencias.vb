@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 
 Namespace SentInformes
 ''' <summary>
-''' The reports of the P and T screens (issue 25): table listings, printed sheets and the sales and
+''' The reports of the P and T screens: table listings, printed sheets and the sales and
 ''' card reports, for the company of the session, on the helpers of the other parts (LlenarInforme,
 ''' ListadoTabla, Lista, ConMoneda, EnMoneda).
 ''' </summary>

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 
 Namespace SentInformes
 ''' <summary>
-''' The reports of the A-U screens (issue 19): listings and printed documents, for the company of the
+''' The reports of the A-U screens: listings and printed documents, for the company of the
 ''' session, on the helpers of the other parts (LlenarInforme, ListadoTabla).
 ''' </summary>
 Partial Public Class Informes
