@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 
 ''' <summary>
-''' The transactions between cost centres of the Transacciones screen (issue 25): a document
+''' The transactions between cost centres of the Transacciones screen: a document
 ''' (TRANSACCION) from one centre to another, in a currency, and its lines (TRANSACCIONDETALLE: the
 ''' product, its quantity, its account and amount), saved in one transaction and audited.
 ''' </summary>
