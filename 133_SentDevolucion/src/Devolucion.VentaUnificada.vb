@@ -1,4 +1,4 @@
-''' <summary>What the unified sales screen (VentaUnif2022) calls of the returns (issue 28).</summary>
+''' <summary>What the unified sales screen (VentaUnif2022) calls of the returns.</summary>
 Partial Public Class Devolucion
 
     ''' <summary>

@@ -1,4 +1,4 @@
-''' <summary>What the batch screen of electronic credit notes calls of the returns (issue 25).</summary>
+''' <summary>What the batch screen of electronic credit notes calls of the returns.</summary>
 Partial Public Class Devolucion
 
     ''' <summary>
