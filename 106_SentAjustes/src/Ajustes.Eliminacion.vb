@@ -1,4 +1,4 @@
-''' <summary>What Proceso de Eliminación de Ajustes calls (issue 25).</summary>
+''' <summary>What Proceso de Eliminación de Ajustes calls.</summary>
 Partial Public Class Ajustes
 
     ''' <summary>
