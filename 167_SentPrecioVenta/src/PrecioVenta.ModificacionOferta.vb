@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-''' <summary>What Precio de Venta calls (issue 25): a price's change given with VAT, the product's offer mark and the sizes of a model.</summary>
+''' <summary>What Precio de Venta calls: a price's change given with VAT, the product's offer mark and the sizes of a model.</summary>
 Partial Public Class PrecioVenta
 
     ''' <summary>Modificar of a price given with VAT: stored net of the VAT's coefficient, rounded to the decimals, as Insertar's overload stores it.</summary>
