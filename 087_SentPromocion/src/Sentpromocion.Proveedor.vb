@@ -1,5 +1,5 @@
 ''' <summary>
-''' The promotions of a supplier's products (issue 25, Promocion2): a discount for the products of
+''' The promotions of a supplier's products (Promocion2): a discount for the products of
 ''' the supplier within ranges of line, family and rubro, between two dates (PROMOCIONPROVEEDOR).
 ''' </summary>
 Partial Public Class Sentpromocion
