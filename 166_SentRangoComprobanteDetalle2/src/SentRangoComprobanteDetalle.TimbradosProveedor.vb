@@ -1,5 +1,5 @@
 ''' <summary>
-''' The stamps of the suppliers (PROVEEDORTIMBRADO) that Timbrados de Proveedores keeps (issue 25): a
+''' The stamps of the suppliers (PROVEEDORTIMBRADO) that Timbrados de Proveedores keeps: a
 ''' stamp of a supplier for a point of issue, its range of numbers and validity, and whether it is in
 ''' force (ESTADOTIMBRADO SI or NO, which the purchases check); each change audited.
 ''' </summary>

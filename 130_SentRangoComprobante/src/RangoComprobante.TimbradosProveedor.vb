@@ -1,4 +1,4 @@
-''' <summary>What Timbrados de Proveedores lists (issue 25): the suppliers with stamps and the stamps of one.</summary>
+''' <summary>What Timbrados de Proveedores lists: the suppliers with stamps and the stamps of one.</summary>
 Partial Public Class RangoComprobante
 
     ''' <summary>The company's suppliers that have stamps (CODPROVEEDOR), by code.</summary>
