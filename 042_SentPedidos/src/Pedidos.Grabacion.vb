@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 
 ''' <summary>
-''' What the Pedidos screen saves (issue 25): an order (PEDIDO) and its lines (PEDIDODETALLE) in one
+''' What the Pedidos screen saves: an order (PEDIDO) and its lines (PEDIDODETALLE) in one
 ''' transaction, under the columns that ImportarPedidos writes and RecorrerDescripcion and
 ''' RecorrerDetalle read back; each change audited.
 ''' </summary>

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 
 ''' <summary>
-''' What Planilla de Acopio saves (issue 25): a collection (ACOPIO) of the orders checked on it
+''' What Planilla de Acopio saves: a collection (ACOPIO) of the orders checked on it
 ''' (ACOPIODETALLE; each order marked PEDIDO.ACOPIO = 1 while it is in one) and the products that the
 ''' stock did not cover (ACOPIONOCUBIERTO), in one transaction; each change audited.
 ''' </summary>
