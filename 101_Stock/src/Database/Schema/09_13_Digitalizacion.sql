@@ -1,0 +1,35 @@
+-- The scanned images of the purchases (CargarImagen, DigCompra_Ultimo, DigCompra_Nuevo_Completo, SentPresupuesto2.Presupuesto), on the image database (Total_Producto.xml).
+CREATE TABLE MOVIIMAGEN (
+    CODIMAGEN NUMERIC(18,0) NOT NULL PRIMARY KEY,
+    CODSUCURSAL NUMERIC(18,0),
+    CODUSUARIO NUMERIC(18,0),
+    CODEMPRESA NUMERIC(18,0),
+    FECGRA DATETIME
+)
+GO
+CREATE TABLE MOVIIMAGENDET (
+    CODDETIMAGEN NUMERIC(18,0) NOT NULL,
+    CODIMAGEN NUMERIC(18,0),
+    NOMBRE VARCHAR(200),
+    FECHACREACION VARCHAR(30),
+    FECHAMODIFICACION VARCHAR(30),
+    IMAGEN VARBINARY(MAX)
+)
+GO
+-- The image of each purchase.
+CREATE TABLE MOVIIMAGENMOVI (
+    CODIMAGEN NUMERIC(18,0),
+    CODCOMPRA NUMERIC(18,0),
+    CODUSUARIO NUMERIC(18,0),
+    CODEMPRESA NUMERIC(18,0),
+    CODSUCURSAL NUMERIC(18,0),
+    FECGRA DATETIME
+)
+GO
+-- The scanned invoice of a purchase (insertarDigitalizacionFact writes it by position).
+CREATE TABLE FACTURA (
+    CODCOMPRA NUMERIC(18,0),
+    CODPROVEEDOR NUMERIC(18,0),
+    ESCANEADO VARBINARY(MAX)
+)
+GO
