@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports Xunit
 
-<CollectionDefinition("i27b")>
-Public Class I27bCollection
+<CollectionDefinition("VentasFarmacia")>
+Public Class VentasFarmaciaCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -11,8 +11,8 @@ End Class
 ''' the social support that a customer has for a product on the sale's date is offered until a sale
 ''' takes it up (APOYOSOCIAL.CODVENTA), with its suppliers' amounts as the discount line's price.
 ''' </summary>
-<Collection("i27b")>
-Public Class VentasFarmaciaTestsI27b
+<Collection("VentasFarmacia")>
+Public Class VentasFarmaciaTests
 
     Private ReadOnly servidor As SqlServerFixture
 

@@ -5,13 +5,13 @@ Imports Xunit
 ''' The rule of the data part that the sale to another branch (VentasSucursal) is the first to call:
 ''' the sale copied as the purchase of the receiving company (Compras.InsertarCopiaVenta).
 ''' </summary>
-<CollectionDefinition("s3")>
-Public Class S3Collection
+<CollectionDefinition("CopiaVentaSucursal")>
+Public Class CopiaVentaSucursalCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
-<Collection("s3")>
-Public Class CopiaVentaSucursalTestsS3
+<Collection("CopiaVentaSucursal")>
+Public Class CopiaVentaSucursalTests
 
     Private ReadOnly servidor As SqlServerFixture
 

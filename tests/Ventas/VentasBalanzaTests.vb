@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports Xunit
 
-<CollectionDefinition("i28b")>
-Public Class I28bCollection
+<CollectionDefinition("VentasBalanzaUnif")>
+Public Class VentasBalanzaUnifCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -11,8 +11,8 @@ End Class
 ''' VentasMinoristas2015) first call them: the scale's ticket lines read from its file, one ticket (number,
 ''' date and time) under one code, read back with the product they weighed.
 ''' </summary>
-<Collection("i28b")>
-Public Class VentasBalanzaTestsI28b
+<Collection("VentasBalanzaUnif")>
+Public Class VentasBalanzaTests
 
     Public Sub New(ByVal servidor As SqlServerFixture)
         Using cnn As New SqlConnection(servidor.ConnectionString)

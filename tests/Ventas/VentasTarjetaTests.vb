@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports Xunit
 
-<CollectionDefinition("i27")>
-Public Class I27Collection
+<CollectionDefinition("VentasModificaPromocionTarjeta")>
+Public Class VentasModificaPromocionTarjetaCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -10,8 +10,8 @@ End Class
 ''' SentInformes.Informes.infVentaTarjetaCredito as Ventas con Tarjetas de Crédito first calls it: the
 ''' card coupons with which the sales were collected, each in the report's currency.
 ''' </summary>
-<Collection("i27")>
-Public Class VentasTarjetaTestsI27
+<Collection("VentasModificaPromocionTarjeta")>
+Public Class VentasTarjetaTests
 
     Private ReadOnly servidor As SqlServerFixture
 

@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports Xunit
 
-<CollectionDefinition("i28")>
-Public Class I28Collection
+<CollectionDefinition("VentasPorLocalPunto")>
+Public Class VentasPorLocalPuntoCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -10,8 +10,8 @@ End Class
 ''' SentInformes.Informes.infVentasPorLocal and infVentasyDevoluciones as Ventas por Local (and its mother-code copy) and Ventas y Devoluciones first call them:
 ''' the sales of each branch by product, or by mother code (the barcode's first six characters), and the returns of the sales by brand.
 ''' </summary>
-<Collection("i28")>
-Public Class VentasPorLocalTestsI28
+<Collection("VentasPorLocalPunto")>
+Public Class VentasPorLocalTests
 
     Public Sub New(ByVal servidor As SqlServerFixture)
         Using cnn As New SqlConnection(servidor.ConnectionString)

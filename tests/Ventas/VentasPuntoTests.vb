@@ -5,8 +5,8 @@ Imports Xunit
 ''' Funcion.VentaAnterior as the point-of-sale screens (VentasPunto, VentasPuntoCopia) first call it: a wholesale
 ''' customer's sale under the minimum passes only when the customer already bought at the branch (another sale, not one left open).
 ''' </summary>
-<Collection("i28")>
-Public Class VentasPuntoTestsI28
+<Collection("VentasPorLocalPunto")>
+Public Class VentasPuntoTests
 
     Public Sub New(ByVal servidor As SqlServerFixture)
         Using cnn As New SqlConnection(servidor.ConnectionString)

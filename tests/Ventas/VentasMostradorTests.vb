@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports Xunit
 
-<CollectionDefinition("i28c")>
-Public Class I28cCollection
+<CollectionDefinition("VentasMostrador")>
+Public Class VentasMostradorCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -10,8 +10,8 @@ End Class
 ''' The counter sale's rules in SentVentas.Ventas that VentasMinoristas, VentasMinoristasCaja and VentasMayoristas
 ''' are the first to call: a line's stock check, and SEDECO's rounding of a total that the cash falls short of.
 ''' </summary>
-<Collection("i28c")>
-Public Class VentasMostradorTestsI28c
+<Collection("VentasMostrador")>
+Public Class VentasMostradorTests
 
     Public Sub New(ByVal servidor As SqlServerFixture)
         Using cnn As New SqlConnection(servidor.ConnectionString)

@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports Xunit
 
-<CollectionDefinition("i28d")>
-Public Class I28dCollection
+<CollectionDefinition("VentasPDV")>
+Public Class VentasPDVCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -10,8 +10,8 @@ End Class
 ''' sentTipoListaPrecio.TipoListaPrecio.ListaDisponiblePorCobrador as the point-of-sale screen (VentasPDVnuevo)
 ''' first calls it when a price list is chosen: only the lists given to the collector pass.
 ''' </summary>
-<Collection("i28d")>
-Public Class VentasPDVTestsI28d
+<Collection("VentasPDV")>
+Public Class VentasPDVTests
 
     Public Sub New(ByVal servidor As SqlServerFixture)
         Using cnn As New SqlConnection(servidor.ConnectionString)

@@ -6,8 +6,8 @@ Imports Xunit
 ''' the discount of the promotion in force today for the product's line, whether the promotion is for cash
 ''' or for credit sales, and "0" when none is.
 ''' </summary>
-<Collection("i27")>
-Public Class VentasPromocionTestsI27
+<Collection("VentasModificaPromocionTarjeta")>
+Public Class VentasPromocionTests
 
     Private ReadOnly servidor As SqlServerFixture
 

@@ -5,8 +5,8 @@ Imports Xunit
 ''' What the unified sales screens (VentaUnif2022, VentaUnif_Anticipo_2023_para_probar) are the first to call:
 ''' the sales walked around the one shown, and what an estimate still holds of a product for its advance sales.
 ''' </summary>
-<Collection("i28b")>
-Public Class VentaUnifTestsI28b
+<Collection("VentasBalanzaUnif")>
+Public Class VentaUnifTests
 
     Public Sub New(ByVal servidor As SqlServerFixture)
         Using cnn As New SqlConnection(servidor.ConnectionString)

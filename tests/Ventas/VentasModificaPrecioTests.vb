@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports Xunit
 
-<CollectionDefinition("f1")>
-Public Class F1Collection
+<CollectionDefinition("VentasModificaPrecio")>
+Public Class VentasModificaPrecioCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -10,8 +10,8 @@ End Class
 ''' The price that the sale-change screen (Ventas_modifica) suggests for a product: the price of the sale's
 ''' branch and the priority asked comes first, read from the product's price rows with their branch.
 ''' </summary>
-<Collection("f1")>
-Public Class VentasModificaPrecioTestsF1
+<Collection("VentasModificaPrecio")>
+Public Class VentasModificaPrecioTests
 
     Public Sub New(ByVal servidor As SqlServerFixture)
         Using cnn As New SqlConnection(servidor.ConnectionString)

@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports Xunit
 
-<CollectionDefinition("i18")>
-Public Class I18Collection
+<CollectionDefinition("VentasManuales")>
+Public Class VentasManualesCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -11,7 +11,7 @@ End Class
 ''' sale saved through the full insertar keeps the number written on the invoice, and the work order, the
 ''' ACR transfer and the TPY cards of its range become this sale's.
 ''' </summary>
-<Collection("i18")>
+<Collection("VentasManuales")>
 Public Class VentasManualesTests
 
     Private ReadOnly servidor As SqlServerFixture

@@ -2,8 +2,8 @@ Imports System.Data.SqlClient
 Imports Stock
 Imports Xunit
 
-<CollectionDefinition("I47PrecioEnDosMonedas")>
-Public Class I47PrecioEnDosMonedasCollection
+<CollectionDefinition("PrecioEnDosMonedas")>
+Public Class PrecioEnDosMonedasCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -14,7 +14,7 @@ End Class
 ''' product 3002 priced 5 RS only, product 3003 0,85 US only; a customer of that type, with a seller and a collector, this machine's (001)
 ''' range of credit sales (CRE) and the default carrier (supplier 15).
 ''' </summary>
-<Collection("I47PrecioEnDosMonedas")>
+<Collection("PrecioEnDosMonedas")>
 Public Class PrecioEnDosMonedasTests
 
     Private ReadOnly servidor As SqlServerFixture

@@ -6,8 +6,8 @@ Imports Xunit
 ''' header changed, the payment lines of the sale's income replaced, and its instalments written again only
 ''' while none of them is collected.
 ''' </summary>
-<Collection("i27")>
-Public Class VentasModificaTestsI27
+<Collection("VentasModificaPromocionTarjeta")>
+Public Class VentasModificaTests
 
     Private ReadOnly servidor As SqlServerFixture
 
