@@ -2,8 +2,8 @@ Imports System.Data.SqlClient
 Imports Stock
 Imports Xunit
 
-<CollectionDefinition("I46Compras")>
-Public Class I46ComprasCollection
+<CollectionDefinition("CompraEnOtraMoneda")>
+Public Class CompraEnOtraMonedaCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -12,8 +12,8 @@ End Class
 ''' currency) of a product kept in guaraníes (last cost 4.620, average 4.500, 10 in stock) and one kept in dollars (last cost 12,50,
 ''' average 12, 4 in stock).
 ''' </summary>
-<Collection("I46Compras")>
-Public Class I46CompraEnOtraMonedaTests
+<Collection("CompraEnOtraMoneda")>
+Public Class CompraEnOtraMonedaTests
 
     Private ReadOnly servidor As SqlServerFixture
 

@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports Xunit
 
-<CollectionDefinition("i26b")>
-Public Class I26bCollection
+<CollectionDefinition("ComprasRemisiones")>
+Public Class ComprasRemisionesCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -11,8 +11,8 @@ End Class
 ''' delivers (a voided note does not count), and the change and collector that a ticket's reprint takes from the cash entry
 ''' that collected the sale (the sale's own collector and no change when none did).
 ''' </summary>
-<Collection("i26b")>
-Public Class RemisionesTestsI26b
+<Collection("ComprasRemisiones")>
+Public Class RemisionesTests
 
     Public Sub New(ByVal servidor As SqlServerFixture)
         Using cnn As New SqlConnection(servidor.ConnectionString)

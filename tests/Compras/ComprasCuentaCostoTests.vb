@@ -5,8 +5,8 @@ Imports Xunit
 ''' What Compras por Cuenta y Centro de Costo first calls: the purchases of a cost centre summed up by account and month,
 ''' another currency's at the purchase's rate over the rate chosen; the import variant keeps the import purchases only.
 ''' </summary>
-<Collection("i26b")>
-Public Class ComprasCuentaCostoTestsI26b
+<Collection("ComprasRemisiones")>
+Public Class ComprasCuentaCostoTests
 
     Public Sub New(ByVal servidor As SqlServerFixture)
         Using cnn As New SqlConnection(servidor.ConnectionString)

@@ -5,8 +5,8 @@ Imports Xunit
 ''' What the customer's remission screen (RemisionCliente) first calls: SentDevolucion's save of a remission takes the first
 ''' number of its voucher that no remission holds, and its lines; it reads back joined to its vehicle; its delete takes both.
 ''' </summary>
-<Collection("i26b")>
-Public Class RemisionClienteTestsI26b
+<Collection("ComprasRemisiones")>
+Public Class RemisionClienteTests
 
     Public Sub New(ByVal servidor As SqlServerFixture)
         Using cnn As New SqlConnection(servidor.ConnectionString)

@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports Xunit
 
-<CollectionDefinition("i26bReparto")>
-Public Class I26bRepartoCollection
+<CollectionDefinition("Reparto")>
+Public Class RepartoCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -11,8 +11,8 @@ End Class
 ''' run takes the next number when its own is taken, its sale's line goes in loading; saved again with the line delivered,
 ''' the line reads back delivered, with its quantity.
 ''' </summary>
-<Collection("i26bReparto")>
-Public Class RepartoTestsI26b
+<Collection("Reparto")>
+Public Class RepartoTests
 
     Public Sub New(ByVal servidor As SqlServerFixture)
         Using cnn As New SqlConnection(servidor.ConnectionString)

@@ -2,8 +2,8 @@ Imports System.Data.SqlClient
 Imports Stock
 Imports Xunit
 
-<CollectionDefinition("i15b")>
-Public Class I15bCollection
+<CollectionDefinition("Remision")>
+Public Class RemisionCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -12,7 +12,7 @@ End Class
 ''' window as a logged-in user does: a delivery note of a sale of two products (Remisión) and its
 ''' voiding (Anular Remisión), Stock en Falta, and each item of those menus opening its screen.
 ''' </summary>
-<Collection("i15b")>
+<Collection("Remision")>
 Public Class RemisionTests
 
     Private ReadOnly servidor As SqlServerFixture
