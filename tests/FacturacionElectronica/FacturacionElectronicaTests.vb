@@ -2,7 +2,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The check digit of a RUC or a CDC as the electronic documents compute it. A sale sent as an electronic
-''' invoice to the service stand-in is in tests/i16 (ServicioFacturacionTests).
+''' invoice to the service stand-in is in ServicioFacturacionTests.
 ''' </summary>
 Public Class FacturacionElectronicaTests
 

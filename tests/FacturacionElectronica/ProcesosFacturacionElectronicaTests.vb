@@ -1,29 +1,29 @@
 Imports Stock
 Imports Xunit
 
-<CollectionDefinition("I49ProcesosFacturacionElectronica")>
-Public Class I49ProcesosFacturacionElectronicaCollection
+<CollectionDefinition("ProcesosFacturacionElectronica")>
+Public Class ProcesosFacturacionElectronicaCollection
     Implements ICollectionFixture(Of SqlServerFixture), ICollectionFixture(Of ServicioFacturacionFixture), ICollectionFixture(Of ServiciosFixture)
 End Class
 
 ''' <summary>
-''' The processes of formFacturacionElectronica, as its example starts it, on the documents of i40's
+''' The processes of formFacturacionElectronica, as its example starts it, on the documents of DocumentosElectronicosTests'
 ''' screens (its data and helpers): Procesar Remisiones Por Lote, Consultar por CDC and the automatic pass.
 ''' </summary>
-<Collection("I49ProcesosFacturacionElectronica")>
+<Collection("ProcesosFacturacionElectronica")>
 Public Class ProcesosFacturacionElectronicaTests
 
-    Private ReadOnly i40 As DocumentosElectronicosTests
+    Private ReadOnly documentos As DocumentosElectronicosTests
     Private ReadOnly servicio As ServicioFacturacionFixture
 
     Public Sub New(ByVal servidor As SqlServerFixture, ByVal servicio As ServicioFacturacionFixture, ByVal servicios As ServiciosFixture)
-        i40 = New DocumentosElectronicosTests(servidor, servicio, servicios)
+        documentos = New DocumentosElectronicosTests(servidor, servicio, servicios)
         Me.servicio = servicio
     End Sub
 
     ''' <summary>The service's address in CONFIGURACIONDE, read again by the next document.</summary>
     Private Sub ServicioEn(ByVal url As String)
-        i40.Valor("UPDATE CONFIGURACIONDE SET URL = '" & url & "' WHERE CODEMPRESA = 1")
+        documentos.Valor("UPDATE CONFIGURACIONDE SET URL = '" & url & "' WHERE CODEMPRESA = 1")
         FacturacionElectronica.Configuracion.config = Nothing
     End Sub
 
@@ -45,14 +45,14 @@ Public Class ProcesosFacturacionElectronicaTests
     <Fact>
     Public Sub LaNotaDeRemisionGuardadaSinServicio_ProcesarRemisionesPorLote_LaEnviaAprobada()
         Using New Cultura("es-PY")
-            Dim codVenta = i40.Vender("40")
-            i40.EnviarPorLote(codVenta)
+            Dim codVenta = documentos.Vender("40")
+            documentos.EnviarPorLote(codVenta)
             Dim remision = "SELECT MAX(CODREMISION) FROM REMISION WHERE CODVENTA = " & codVenta
             ServicioEn("http://127.0.0.1:" & SqlServerFixture.PuertoLibre() & "/")
-            i40.Remitir(codVenta, Function() Not IsDBNull(i40.Valor(remision)))
+            documentos.Remitir(codVenta, Function() Not IsDBNull(documentos.Valor(remision)))
             ServicioEn(servicio.Url)
-            Dim estado = "SELECT ISNULL(MAX(ESTADOSET), '') FROM REMISIONDE WHERE CODREMISION = " & CLng(i40.Valor(remision))
-            Assert.Equal("", CStr(i40.Valor(estado)))
+            Dim estado = "SELECT ISNULL(MAX(ESTADOSET), '') FROM REMISIONDE WHERE CODREMISION = " & CLng(documentos.Valor(remision))
+            Assert.Equal("", CStr(documentos.Valor(estado)))
             EnLaVentana(Sub(v) DocumentosElectronicosTests.Respondiendo(
                             Sub() DocumentosElectronicosTests.Miembro(Of ToolStripItem)(v, "ProcesarNotaDeCreditoPorLoteToolStripMenuItem2").PerformClick(), v,
                             Sub(f)
@@ -60,9 +60,9 @@ Public Class ProcesosFacturacionElectronicaTests
                                 DocumentosElectronicosTests.Miembro(Of DateTimePicker)(f, "dtpHasta").Value = Today
                                 DocumentosElectronicosTests.Miembro(Of Button)(f, "cmdBuscar").PerformClick()
                                 DocumentosElectronicosTests.Miembro(Of Button)(f, "cmdProcesar").PerformClick()
-                                DocumentosElectronicosTests.Esperar(Function() CStr(i40.Valor(estado)) <> "" AndAlso CStr(i40.Valor(estado)) <> "Recibido")
+                                DocumentosElectronicosTests.Esperar(Function() CStr(documentos.Valor(estado)) <> "" AndAlso CStr(documentos.Valor(estado)) <> "Recibido")
                             End Sub))
-            Assert.Equal("Aprobado", CStr(i40.Valor(estado)))
+            Assert.Equal("Aprobado", CStr(documentos.Valor(estado)))
         End Using
     End Sub
 
@@ -74,12 +74,12 @@ Public Class ProcesosFacturacionElectronicaTests
     <Fact>
     Public Sub ConsultarPorCDC_YElPasoAutomatico_DanElEstadoDeLaVentaAprobada()
         Using New Cultura("es-PY")
-            Dim codVenta = i40.Vender("40")
-            i40.EnviarPorLote(codVenta)
-            Dim cdc = CStr(i40.Valor("SELECT CDC FROM VENTASDE WHERE CODVENTA = " & codVenta))
+            Dim codVenta = documentos.Vender("40")
+            documentos.EnviarPorLote(codVenta)
+            Dim cdc = CStr(documentos.Valor("SELECT CDC FROM VENTASDE WHERE CODVENTA = " & codVenta))
             Dim desconocido = "9" & cdc.Substring(1)
             Dim respuestas As New List(Of String)
-            i40.Valor("UPDATE VENTASDE SET ESTADOSET = 'Recibido', MENSAJESET = '', PROTOCOLO = NULL WHERE CODVENTA = " & codVenta) ' as a batch leaves it before its answer
+            documentos.Valor("UPDATE VENTASDE SET ESTADOSET = 'Recibido', MENSAJESET = '', PROTOCOLO = NULL WHERE CODVENTA = " & codVenta) ' as a batch leaves it before its answer
             EnLaVentana(Sub(v)
                             DocumentosElectronicosTests.Respondiendo(
                                 Sub() DocumentosElectronicosTests.Miembro(Of ToolStripItem)(v, "ConsultarPorCDCToolStripMenuItem").PerformClick(), v,
@@ -97,10 +97,10 @@ Public Class ProcesosFacturacionElectronicaTests
                             DocumentosElectronicosTests.Esperar(Function() pasada.IsCompleted)
                         End Sub)
             Assert.Contains("Estado: VERIFICADO", respuestas(0))
-            Assert.Contains("Documento: " & i40.Numero(codVenta).Insert(6, "-").Insert(3, "-"), respuestas(0))
+            Assert.Contains("Documento: " & documentos.Numero(codVenta).Insert(6, "-").Insert(3, "-"), respuestas(0))
             Assert.Equal("La SET no respondió por el CDC " & desconocido, respuestas(1))
-            Assert.Equal("Aprobado", CStr(i40.Valor("SELECT ESTADOSET FROM VENTASDE WHERE CODVENTA = " & codVenta)))
-            Assert.NotEqual("", CStr(i40.Valor("SELECT ISNULL(PROTOCOLO, '') FROM VENTASDE WHERE CODVENTA = " & codVenta)))
+            Assert.Equal("Aprobado", CStr(documentos.Valor("SELECT ESTADOSET FROM VENTASDE WHERE CODVENTA = " & codVenta)))
+            Assert.NotEqual("", CStr(documentos.Valor("SELECT ISNULL(PROTOCOLO, '') FROM VENTASDE WHERE CODVENTA = " & codVenta)))
         End Using
     End Sub
 

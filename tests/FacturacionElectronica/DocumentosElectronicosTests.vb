@@ -4,8 +4,8 @@ Imports System.Reflection
 Imports Stock
 Imports Xunit
 
-<CollectionDefinition("I40DocumentosElectronicos")>
-Public Class I40DocumentosElectronicosCollection
+<CollectionDefinition("DocumentosElectronicos")>
+Public Class DocumentosElectronicosCollection
     Implements ICollectionFixture(Of SqlServerFixture), ICollectionFixture(Of ServicioFacturacionFixture), ICollectionFixture(Of ServiciosFixture)
 End Class
 
@@ -18,7 +18,7 @@ End Class
 ''' the credit note of Devolucion de Venta, the remission note of Remisión (REE) and Ventas' Correo, whose
 ''' mail reaches the mail server's stand-in. Customer 40's RUC has the right check digit, 41's not.
 ''' </summary>
-<Collection("I40DocumentosElectronicos")>
+<Collection("DocumentosElectronicos")>
 Public Class DocumentosElectronicosTests
 
     Private ReadOnly servidor As SqlServerFixture
