@@ -6,12 +6,12 @@ Imports Xunit
 ''' Archivos > Stock en falta (StockEnFalta): a product typed by its code and added goes on the
 ''' branch's list of missing products, which the screen's grid shows and the report lists.
 ''' </summary>
-<CollectionDefinition("i19")>
-Public Class I19Collection
+<CollectionDefinition("StockEnFalta")>
+Public Class StockEnFaltaCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
-<Collection("i19")>
+<Collection("StockEnFalta")>
 Public Class StockEnFaltaTests
 
     Private ReadOnly servidor As SqlServerFixture

@@ -2,8 +2,8 @@ Imports System.Data.SqlClient
 Imports Stock
 Imports Xunit
 
-<CollectionDefinition("k1")>
-Public Class K1Collection
+<CollectionDefinition("Cliente")>
+Public Class ClienteCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -11,8 +11,8 @@ End Class
 ''' The customer screen (Archivos > Cliente) as its menu item opens it: the RUC typed for a new
 ''' customer is checked when its box is left.
 ''' </summary>
-<Collection("k1")>
-Public Class ClienteTestsK1
+<Collection("Cliente")>
+Public Class ClienteTests
 
     Private ReadOnly servidor As SqlServerFixture
 
