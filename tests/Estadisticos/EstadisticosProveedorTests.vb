@@ -7,12 +7,12 @@ Imports Xunit
 ''' en Falta, Stock Valorizado por Compras, Control de Carga de Remisión), opened as their menu handlers open them: Mostrar shows the report in the viewer
 ''' with the rows of the day's documents (two purchases of one product at two costs and a sale of it).
 ''' </summary>
-<CollectionDefinition("c11")>
-Public Class C11Collection
+<CollectionDefinition("EstadisticosProveedor")>
+Public Class EstadisticosProveedorCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
-<Collection("c11")>
+<Collection("EstadisticosProveedor")>
 Public Class EstadisticosProveedorTests
 
     Private ReadOnly servidor As SqlServerFixture

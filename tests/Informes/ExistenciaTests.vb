@@ -5,8 +5,8 @@ Imports Xunit
 ''' SentInformes.Informes as Existencia de Productos Detallado Reconstruido calls it first: a deposit's
 ''' stock at the end of the cut-off day is its stock now less what moved after that day.
 ''' </summary>
-<Collection("i26")>
-Public Class ExistenciaTestsI26
+<Collection("ExistenciaResumenRutas")>
+Public Class ExistenciaTests
 
     Private ReadOnly informe As New SentInformes.Informes With {.empCodigo = 1, .empDescripcion = "EMPRESA"}
 

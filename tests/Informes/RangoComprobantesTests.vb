@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports Xunit
 
-<CollectionDefinition("i26c")>
-Public Class I26cCollection
+<CollectionDefinition("RangoComprobantes")>
+Public Class RangoComprobantesCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -11,8 +11,8 @@ End Class
 ''' the sales that its condition picks, each printed once; and an invoice exported as PDF (RangoExportacionTicket)
 ''' is no longer enabled for another export.
 ''' </summary>
-<Collection("i26c")>
-Public Class RangoComprobantesTestsI26c
+<Collection("RangoComprobantes")>
+Public Class RangoComprobantesTests
 
     Private ReadOnly servidor As SqlServerFixture
 

@@ -4,8 +4,8 @@ Imports CrystalDecisions.Shared
 Imports Stock
 Imports Xunit
 
-<CollectionDefinition("InformesC7")>
-Public Class InformesC7Collection
+<CollectionDefinition("Informes")>
+Public Class InformesCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -14,7 +14,7 @@ End Class
 ''' Server stand-in: a purchase, a sale, two quotes (one cancelled) and a cancelled sale in the
 ''' audit, each screen as its menu item opens it and what its Mostrar hands to the report.
 ''' </summary>
-<Collection("InformesC7")>
+<Collection("Informes")>
 Public Class InformesTests
 
     Private ReadOnly servidor As SqlServerFixture

@@ -5,8 +5,8 @@ Imports Xunit
 ''' SentInformes.Informes as Resumen de Ventas General calls it first: a product's units and amount
 ''' of a month are its sales less its returns of that month.
 ''' </summary>
-<Collection("i26")>
-Public Class ResumenVentasTestsI26
+<Collection("ExistenciaResumenRutas")>
+Public Class ResumenVentasTests
 
     Private ReadOnly informe As New SentInformes.Informes With {.empCodigo = 1, .empDescripcion = "EMPRESA"}
 

@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports Xunit
 
-<CollectionDefinition("i26")>
-Public Class I26Collection
+<CollectionDefinition("ExistenciaResumenRutas")>
+Public Class ExistenciaResumenRutasCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -10,8 +10,8 @@ End Class
 ''' SentClientes.Clientes as Rutas de Vendedores calls it first: the customers of a seller's day are
 ''' saved with their routes all together, or none of them.
 ''' </summary>
-<Collection("i26")>
-Public Class RutasTestsI26
+<Collection("ExistenciaResumenRutas")>
+Public Class RutasTests
 
     Private ReadOnly servidor As SqlServerFixture
     Private ReadOnly clientes As New SentClientes.Clientes
