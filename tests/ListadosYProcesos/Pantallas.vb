@@ -2,14 +2,14 @@ Imports System.Data.SqlClient
 Imports System.Reflection
 Imports Xunit
 
-''' <summary>c5's job tests run on their own stand-in database.</summary>
-<CollectionDefinition("c5")>
-Public Class C5Coleccion
+''' <summary>The Listados and Procesos job tests run on their own stand-in database.</summary>
+<CollectionDefinition("ListadosYProcesos")>
+Public Class ListadosYProcesosColeccion
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
 ''' <summary>
-''' For c5's job tests: SQL on the stand-in, a field's validation as the screens wire it, and a step that
+''' For the Listados and Procesos job tests: SQL on the stand-in, a field's validation as the screens wire it, and a step that
 ''' answers Yes to each message box and question it shows (the questions go on to the work), keeping their text.
 ''' </summary>
 Friend Module Pantallas

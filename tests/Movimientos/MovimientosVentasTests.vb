@@ -4,8 +4,8 @@ Imports CrystalDecisions.Shared
 Imports Stock
 Imports Xunit
 
-<CollectionDefinition("I15aMovimientosVentas")>
-Public Class I15aMovimientosVentasCollection
+<CollectionDefinition("MovimientosVentas")>
+Public Class MovimientosVentasCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -17,7 +17,7 @@ End Class
 ''' default carrier (supplier 15), two products with 10 in stock and this machine's (001) range of
 ''' credit sales (CRE, last 4716) and of credit notes (NC).
 ''' </summary>
-<Collection("I15aMovimientosVentas")>
+<Collection("MovimientosVentas")>
 Public Class MovimientosVentasTests
 
     Private ReadOnly servidor As SqlServerFixture

@@ -5,7 +5,7 @@ Imports Xunit
 ''' Informes > Listados (MDIStock2.8): each menu item opens its range screen, whose Mostrar fills its report
 ''' with the rows of the stand-in that fall in the ranges (all of them, with the ranges left empty).
 ''' </summary>
-<Collection("c5")>
+<Collection("ListadosYProcesos")>
 Public Class ListadosTests
     Private ReadOnly db As SqlServerFixture
     Private Shared cargado As Boolean

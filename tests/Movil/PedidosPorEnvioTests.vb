@@ -3,13 +3,13 @@ Imports Stock
 Imports Xunit
 
 ''' <summary>Informes > Norvodor Movil > Pedidos por Envío: Mostrar counts again what Limpiar left blank.</summary>
-<CollectionDefinition("PedidosPorEnvioE4")>
-Public Class PedidosPorEnvioE4Collection
+<CollectionDefinition("PedidosPorEnvio")>
+Public Class PedidosPorEnvioCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
-<Collection("PedidosPorEnvioE4")>
-Public Class PedidosPorEnvioE4Tests
+<Collection("PedidosPorEnvio")>
+Public Class PedidosPorEnvioTests
 
     Private ReadOnly servidor As SqlServerFixture
 

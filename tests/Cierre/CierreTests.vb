@@ -2,13 +2,13 @@ Imports System.Data.SqlClient
 Imports Stock
 Imports Xunit
 
-<CollectionDefinition("C41Cierre")>
-Public Class C41CierreCollection
+<CollectionDefinition("Cierre")>
+Public Class CierreCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
-<CollectionDefinition("C41SinMoneda")>
-Public Class C41SinMonedaCollection
+<CollectionDefinition("CierreSinMoneda")>
+Public Class CierreSinMonedaCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -18,7 +18,7 @@ End Class
 ''' The currencies and today's rates, a product with stock, a second branch (002), the transfer and adjustment vouchers
 ''' with this machine's ranges, a concept, a discount, a customer type and an electronic sales return; no adjustment yet.
 ''' </summary>
-<Collection("C41Cierre")>
+<Collection("Cierre")>
 Public Class CierreTests
 
     Private ReadOnly servidor As SqlServerFixture
@@ -221,7 +221,7 @@ Public Class CierreTests
 End Class
 
 ''' <summary>The report screens on the seed's database, with no currency yet: they close and leave the main window.</summary>
-<Collection("C41SinMoneda")>
+<Collection("CierreSinMoneda")>
 Public Class CierreSinMonedaTests
 
     Public Sub New(ByVal servidor As SqlServerFixture)

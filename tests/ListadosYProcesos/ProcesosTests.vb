@@ -5,7 +5,7 @@ Imports Xunit
 ''' Procesos (MDIStock2.8): each menu item's screen does its work on the stand-in. The sales, returns and
 ''' estimates to void are typed by voucher type and number, as the user does; the dialogs' questions get Yes.
 ''' </summary>
-<Collection("c5")>
+<Collection("ListadosYProcesos")>
 Public Class ProcesosTests
     Private ReadOnly db As SqlServerFixture
 

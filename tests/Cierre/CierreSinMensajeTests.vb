@@ -2,8 +2,8 @@ Imports System.Data.SqlClient
 Imports Stock
 Imports Xunit
 
-<CollectionDefinition("i48")>
-Public Class I48Collection
+<CollectionDefinition("CierreSinMensaje")>
+Public Class CierreSinMensajeCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -12,7 +12,7 @@ End Class
 ''' (under Mono a closing form validates every box): no lookup's message, no exception, and the main window goes on.
 ''' The company has its currency with today's rate (which the screens' amounts need to open), no rate on the year's last day.
 ''' </summary>
-<Collection("i48")>
+<Collection("CierreSinMensaje")>
 Public Class CierreSinMensajeTests
 
     Private ReadOnly servidor As SqlServerFixture
