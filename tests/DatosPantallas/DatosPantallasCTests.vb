@@ -7,12 +7,12 @@ Imports Xunit
 ''' saved in the forms of ClienteMostrador2 and ClienteMostradorFE, and the monthly comparison kept by
 ''' branch and year (Comparativo Anual Mensual).
 ''' </summary>
-<CollectionDefinition("i20")>
-Public Class I20Collection
+<CollectionDefinition("DatosPantallasC")>
+Public Class DatosPantallasCCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
-<Collection("i20")>
+<Collection("DatosPantallasC")>
 Public Class DatosPantallasCTests
 
     Private ReadOnly servidor As SqlServerFixture

@@ -2,8 +2,8 @@ Imports System.Data.SqlClient
 Imports Stock
 Imports Xunit
 
-<CollectionDefinition("I39Cotizaciones")>
-Public Class I39CotizacionesCollection
+<CollectionDefinition("Cotizaciones")>
+Public Class CotizacionesCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -14,8 +14,8 @@ End Class
 ''' guaraníes, so that an amount times COTIZACION1 / COTIZACION2 is the amount in dollars. The company has a
 ''' sale and a purchase of a product to return, and an earlier adjustment, which the Ajuste screen opens on.
 ''' </summary>
-<Collection("I39Cotizaciones")>
-Public Class CotizacionesTestsI39
+<Collection("Cotizaciones")>
+Public Class CotizacionesTests
 
     Private ReadOnly servidor As SqlServerFixture
 

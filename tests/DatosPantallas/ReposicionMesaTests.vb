@@ -8,12 +8,12 @@ Imports Xunit
 ''' after a stay (FrmVentaPostEstadia, FrmFacturacionHabitacion) a room's overnight hours (MovimientoHabitacion2)
 ''' and the rooms' sales posted to the motel's webhook (FrmHabitaciones).
 ''' </summary>
-<CollectionDefinition("i23")>
-Public Class I23Collection
+<CollectionDefinition("ReposicionMesa")>
+Public Class ReposicionMesaCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
-<Collection("i23")>
+<Collection("ReposicionMesa")>
 Public Class ReposicionMesaTests
 
     Private ReadOnly servidor As SqlServerFixture

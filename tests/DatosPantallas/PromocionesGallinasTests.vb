@@ -6,12 +6,12 @@ Imports Xunit
 ''' promotion (Promociones) and the hens' production that the Gallina screens keep as the chickens'
 ''' one is kept (ProduccionPollo on PRODUCCIONGALLINA).
 ''' </summary>
-<CollectionDefinition("i25")>
-Public Class I25Collection
+<CollectionDefinition("PromocionesGallinas")>
+Public Class PromocionesGallinasCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
-<Collection("i25")>
+<Collection("PromocionesGallinas")>
 Public Class PromocionesGallinasTests
 
     Private ReadOnly servidor As SqlServerFixture

@@ -6,8 +6,8 @@ Imports Xunit
 ''' (SentCompra.Compra.insertar): the goods come into the branch's stock and a credit leaves its
 ''' instalments to pay; its lines are read back as the screen loads them.
 ''' </summary>
-<Collection("i22")>
-Public Class CompraI22Tests
+<Collection("Inventario")>
+Public Class IngresoProductoTerminadoTests
     Private ReadOnly db As SqlServerFixture
 
     Public Sub New(ByVal db As SqlServerFixture)

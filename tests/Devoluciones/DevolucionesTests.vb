@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports Xunit
 
-<CollectionDefinition("i21")>
-Public Class I21Collection
+<CollectionDefinition("DevolucionesDebitos")>
+Public Class DevolucionesDebitosCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -11,8 +11,8 @@ End Class
 ''' DevolucionNeta, DevolucionTORVELIX): a return's change and delete move the branch's stock, and
 ''' the equipment a return brings back goes back in stock under it.
 ''' </summary>
-<Collection("i21")>
-Public Class DevolucionesTestsI21
+<Collection("DevolucionesDebitos")>
+Public Class DevolucionesTests
     Implements IDisposable
 
     Private ReadOnly servidor As SqlServerFixture

@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports Xunit
 
-<CollectionDefinition("i22")>
-Public Class I22Coleccion
+<CollectionDefinition("Inventario")>
+Public Class InventarioColeccion
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
@@ -10,8 +10,8 @@ End Class
 ''' The inventory rules that the screens E, I and L are the first to call: undoing a partial closing
 ''' (Eliminar Cierre de Inventario) and the counts of a branch's inventory opening (Inventario Vital).
 ''' </summary>
-<Collection("i22")>
-Public Class InventarioI22Tests
+<Collection("Inventario")>
+Public Class InventarioTests
     Private ReadOnly db As SqlServerFixture
 
     Public Sub New(ByVal db As SqlServerFixture)

@@ -5,8 +5,8 @@ Imports Xunit
 ''' Funcion.Funcion as the debit note screens call it first: the RUC's check digit that the customer's
 ''' box is validated with, and the dose of a vending machine's line that the counters are multiplied by.
 ''' </summary>
-<Collection("i21")>
-Public Class DebitosTestsI21
+<Collection("DevolucionesDebitos")>
+Public Class DebitosTests
 
     Private ReadOnly servidor As SqlServerFixture
     Private ReadOnly funcion As New Funcion.Funcion

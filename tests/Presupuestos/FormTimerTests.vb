@@ -7,13 +7,13 @@ Imports Xunit
 ''' with a sale gets the notice that closes its follow-up; the notices go to the day's log that
 ''' the quotes' daily mail lists.
 ''' </summary>
-<CollectionDefinition("i19timer")>
-Public Class I19TimerCollection
+<CollectionDefinition("FormTimer")>
+Public Class FormTimerCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
 
-<Collection("i19timer")>
-Public Class FormTimerI19Tests
+<Collection("FormTimer")>
+Public Class FormTimerTests
 
     Private ReadOnly servidor As SqlServerFixture
 
