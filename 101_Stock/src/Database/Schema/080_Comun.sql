@@ -1,4 +1,4 @@
--- The setup screens of the Stock menu and the mobile sellers' and ranking reports (helper c0): the
+-- The setup screens of the Stock menu and the mobile sellers' and ranking reports: the
 -- tables and columns they read and write. A table declared in an earlier file gains the columns
 -- listed here.
 

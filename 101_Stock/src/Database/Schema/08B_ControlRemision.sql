@@ -1,4 +1,4 @@
--- c11: Control de Carga de Remisión (ControlEnvioRemisión) filters the sales by delivery date,
+-- Control de Carga de Remisión (ControlEnvioRemisión) filters the sales by delivery date,
 -- price kind and the customer's zone.
 CREATE TABLE VENTAS (
     CODVENTA NUMERIC(18,0) NOT NULL,
