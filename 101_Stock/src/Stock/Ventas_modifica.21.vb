@@ -324,13 +324,15 @@ Partial Public Class Ventas_modifica
             Else
                 Panel1.Visible = True
             End If
+        Else
+            MManoObra.Close()
         End If
     End Sub
     Private Sub BuscarPedidosMateriales()
         TextBox2_Validated(Nothing, Nothing)
         Dim DevPedido As Decimal = 0.0
         Dim MPedidosMateriales As SqlDataReader = sentVentas.ObtenerPedidosMateriales(TextBox39.Tag)
-        If MPedidosMateriales.HasRows = False Then Exit Sub
+        If MPedidosMateriales.HasRows = False Then MPedidosMateriales.Close() : Exit Sub
         Try
             Do While MPedidosMateriales.Read
                 TextBox9.Text = Funcion.Descripcion_Tabla("CODIGOBARRA", "PRODUCTOS", "CODPRODUCTO", MPedidosMateriales.Item("CODPRODUCTO"), Principal.EmpCodigo)

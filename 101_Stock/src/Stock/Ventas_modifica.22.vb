@@ -35,6 +35,8 @@ Partial Public Class Ventas_modifica
                     Loop
                     dr.Close()
                     CantidadAux = 0
+                Else
+                    dr.Close()
                 End If
 
             ElseIf detVentas.Rows(i).Item("CodLinea") = SIMCARD Then
@@ -56,6 +58,8 @@ Partial Public Class Ventas_modifica
                         Me.TextBox19.Tag = 0
                     Loop
                     dr.Close()
+                Else
+                    dr.Close()
                 End If
 
             ElseIf detVentas.Rows(i).Item("CodLinea") = ESN Then
@@ -76,6 +80,8 @@ Partial Public Class Ventas_modifica
                         Me.TextBox21.Text = ""
                         Me.TextBox21.Tag = 0
                     Loop
+                    dr.Close()
+                Else
                     dr.Close()
                 End If
             End If
