@@ -1,7 +1,7 @@
 Namespace Stock
 ''' <summary>
 ''' The start and the line entry of the sale to another branch, as its nearest copy, the sale of the two
-''' warehouses VentasLX, has them (VentasLX.e5.vb, VentasLX.3.vb), on this screen's own members.
+''' warehouses VentasLX, has them (VentasLX.Inicio.vb, VentasLX.3.vb), on this screen's own members.
 ''' </summary>
 Partial Public Class VentasSucursal
 
