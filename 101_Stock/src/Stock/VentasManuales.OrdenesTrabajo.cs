@@ -124,12 +124,6 @@ namespace Stock
 			global::System.EventArgs e = default;
 			TextBox2_Validated(RuntimeHelpers.GetObjectValue(sender), e);
 			objDr = sentVentas.ObtenerManoObra(Conversions.ToLong(TextBox39.Tag));
-			if (!objDr.HasRows)
-			{
-				objDr.Close();
-				return;
-			}
-
 			if (objDr.HasRows)
 			{
 				TextBox9.Text = Conversions.ToString(Principal.funcion.Descripcion_Tabla("CODIGOBARRA", "PRODUCTOS", "CODPRODUCTO", Conversions.ToString(Principal.MANOOBRA), Conversions.ToString(Principal.EmpCodigo)));
@@ -167,6 +161,10 @@ namespace Stock
 				{
 					Panel1.Visible = true;
 				}
+			}
+			else
+			{
+				objDr.Close();
 			}
 		}
 
