@@ -14,7 +14,7 @@ namespace SentActualizacionPrecio
         SqlCommand cmd, cmdc2;
         SqlDataReader dr2;
         SqlDataAdapter da;
-        SqlConnection cnn, cnn2;
+        SqlConnection cnn;
         BD.ABD ser;
         Funcion.Funcion sentFuncion;
         Funcion.Cadenas sentFuncionC;
@@ -46,8 +46,6 @@ namespace SentActualizacionPrecio
             cnn = new SqlConnection();
             cnn = ser.Abrir();
             ser = new BD.ABD();
-            cnn2 = new SqlConnection();
-            cnn2 = ser.Abrir();
             SqlCommand cmd = cnn.CreateCommand();
             SqlTransaction myTrans = null;
             cmd.Connection = cnn;
@@ -91,7 +89,7 @@ namespace SentActualizacionPrecio
                 }
                 return 1000000000 + 1;
             }
-            finally { ser.Cerrar(ref cnn); ser.Cerrar(ref cnn2); if (this.dr2 != null) this.dr2.Close(); }
+            finally { ser.Cerrar(ref cnn); if (this.dr2 != null) this.dr2.Close(); }
         }
         public long actualizaPrecioCambio(long CodEmpresa, string CambioDirecto, int CanDecimales, long codmoneda1, long codmoneda2, string CondicionMoneda = "", string condiciones = "")
         {
@@ -100,8 +98,6 @@ namespace SentActualizacionPrecio
             cnn = new SqlConnection();
             cnn = ser.Abrir();
             ser = new BD.ABD();
-            cnn2 = new SqlConnection();
-            cnn2 = ser.Abrir();
             SqlCommand cmd = cnn.CreateCommand();
             SqlTransaction myTrans = null;
             cmd.Connection = cnn;
@@ -144,7 +140,7 @@ namespace SentActualizacionPrecio
                 }
                 return 1000000000 + 1;
             }
-            finally { ser.Cerrar(ref cnn); ser.Cerrar(ref cnn2); if (this.dr2 != null) this.dr2.Close(); }
+            finally { ser.Cerrar(ref cnn); if (this.dr2 != null) this.dr2.Close(); }
         }
         public SqlDataReader contar(string Sentencia_sql)
         {
@@ -172,8 +168,6 @@ namespace SentActualizacionPrecio
             cnn = new SqlConnection();
             cnn = ser.Abrir();
             ser = new BD.ABD();
-            cnn2 = new SqlConnection();
-            cnn2 = ser.Abrir();
             SqlCommand cmd = cnn.CreateCommand();
             SqlTransaction myTrans = null;
             cmd.Connection = cnn;
@@ -215,7 +209,7 @@ namespace SentActualizacionPrecio
                 }
                 return 1000000000 + 1;
             }
-            finally { ser.Cerrar(ref cnn); ser.Cerrar(ref cnn2); if (this.dr2 != null) this.dr2.Close(); }
+            finally { ser.Cerrar(ref cnn); if (this.dr2 != null) this.dr2.Close(); }
         }
         public long actualizaCostoCambioDirecto(long CodEmpresa, string CambioDirecto, int CanDecimales, long codmoneda1, long codmoneda2, string CondicionMoneda = "", string condiciones = "")
         {
@@ -224,8 +218,6 @@ namespace SentActualizacionPrecio
             cnn = new SqlConnection();
             cnn = ser.Abrir();
             ser = new BD.ABD();
-            cnn2 = new SqlConnection();
-            cnn2 = ser.Abrir();
             SqlCommand cmd = cnn.CreateCommand();
             SqlTransaction myTrans = null;
             cmd.Connection = cnn;
@@ -268,7 +260,7 @@ namespace SentActualizacionPrecio
                 }
                 return 1000000000 + 1;
             }
-            finally { ser.Cerrar(ref cnn); ser.Cerrar(ref cnn2); if (this.dr2 != null) this.dr2.Close(); }
+            finally { ser.Cerrar(ref cnn); if (this.dr2 != null) this.dr2.Close(); }
         }
     }
 }
