@@ -64,7 +64,7 @@ Public Class PresupuestoVenta
         Try
             sql = ""
             sql = "DECLARE @NUMERO NUMERIC(9), " & vbCrLf & "@CODPRESUPUESTO NUMERIC(9) " & vbCrLf & "SET @CODPRESUPUESTO = " & _
-            "(SELECT ISNULL(MAX(CODPRESUPUESTO),0)+1 FROM PRESUPUESTOVENTAS) " & vbCrLf & "SET @NUMERO = " & _
+            "(SELECT ISNULL(MAX(CODPRESUPUESTO),0)+1 FROM PRESUPUESTOVENTAS WITH (UPDLOCK, HOLDLOCK)) " & vbCrLf & "SET @NUMERO = " & _
             "(SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codEmpresa & " AND " & _
             "D.CODSUCURSAL = " & codSucursal & " AND D.IP = @IP AND D.CODCOMPROBANTE = " & codComprobante & ") " & vbCrLf & _
             "INSERT INTO PRESUPUESTOVENTAS(CODPRESUPUESTO, CODMONEDA, CODCOMPROBANTE, CODCLIENTE, CODVENDEDOR, " & _
@@ -591,10 +591,11 @@ Public Class PresupuestoVenta
         "WHERE V.CODPRESUPUESTO = " & codigo_presupuesto & " order by v.LINEANUMERO "
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader()
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
         End Try
         Return Nothing
@@ -719,10 +720,13 @@ Public Class PresupuestoVenta
         End If
 
 
-        da = New SqlDataAdapter(sql, cnn)
-        ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da = New SqlDataAdapter(sql, cnn)
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
@@ -741,7 +745,8 @@ Public Class PresupuestoVenta
             dr = cmd.ExecuteReader()
             Return dr
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
 
         End Try
@@ -777,6 +782,8 @@ Public Class PresupuestoVenta
             dr = cmd.ExecuteReader()
             Return dr
         Catch ex As Exception
+            MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
         End Try
         Return Nothing
@@ -798,11 +805,11 @@ Public Class PresupuestoVenta
             da = New SqlDataAdapter(sql, cnn)
             ds = New DataSet
             da.Fill(ds)
-            ser.Cerrar(cnn)
             Return ds
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
-
+            ser.Cerrar(cnn)
         End Try
         Return Nothing
     End Function
@@ -841,7 +848,7 @@ Public Class PresupuestoVenta
         sql = sql & condicion
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader()
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
 
@@ -955,7 +962,7 @@ Public Class PresupuestoVenta
         Catch EX As Exception
             MsgBox(EX.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(cnn)
         End Try
     End Function
@@ -981,6 +988,8 @@ Public Class PresupuestoVenta
             cmd.Transaction = myTransaction
             cmd.Connection = cnn
             cmd.ExecuteNonQuery()
+            myTransaction.Commit()
+            Return True
 
         Catch ex As Exception
             myTransaction.Rollback("InsertarPresupuestoCRM")
