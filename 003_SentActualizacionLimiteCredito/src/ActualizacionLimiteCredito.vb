@@ -45,7 +45,7 @@ Public Class ActualizacionLimiteCredito
             Dim myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "actualiza")
             cmd.Connection = cnn
             cmd.Transaction = myTrans
-            b = Date.Parse(Now, formato)
+            b = Now
             strFecha = b
 
             Try
@@ -68,6 +68,7 @@ Public Class ActualizacionLimiteCredito
                 End Try
             Finally
                 ser.Cerrar(cnn)
+                ser.Cerrar(cnn2)
             End Try
 
     End Function
@@ -85,7 +86,7 @@ Public Class ActualizacionLimiteCredito
         Dim myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "actualiza")
         cmd.Connection = cnn
         cmd.Transaction = myTrans
-        b = Date.Parse(Now, formato)
+        b = Now
         strFecha = b
 
         Try
@@ -145,14 +146,16 @@ Public Class ActualizacionLimiteCredito
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("actualiza")
-            Catch exRoll As SqlException
+            Catch exRoll As Exception
                 If (myTrans.Connection Is Nothing) Then
                     Return 1000000001
                 End If
             End Try
             Return 1000000001
         Finally
+            If dr2 IsNot Nothing Then dr2.Close()
             ser.Cerrar(cnn)
+            ser.Cerrar(cnn2)
         End Try
     End Function
 
@@ -169,7 +172,7 @@ Public Class ActualizacionLimiteCredito
         Dim myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "actualiza")
         cmd.Connection = cnn
         cmd.Transaction = myTrans
-        b = Date.Parse(Now, formato)
+        b = Now
         strFecha = b
 
         Try
@@ -229,14 +232,16 @@ Public Class ActualizacionLimiteCredito
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("actualiza")
-            Catch exRoll As SqlException
+            Catch exRoll As Exception
                 If (myTrans.Connection Is Nothing) Then
                     Return 1000000001
                 End If
             End Try
             Return 1000000001
         Finally
+            If dr2 IsNot Nothing Then dr2.Close()
             ser.Cerrar(cnn)
+            ser.Cerrar(cnn2)
         End Try
 
     End Function
@@ -252,7 +257,7 @@ Public Class ActualizacionLimiteCredito
         sql = Sentencia_sql
         Try
             cmd = New SqlCommand(sql, sqlCon)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
         End Try
