@@ -124,7 +124,7 @@ Public Class UnidadMedida
     End Function
     Public Function DsRecorrerCodigo(ByVal codigo As Long) As DataTable
         ' The same DataTable instance is reused and returned on every call, so callers share it.
-        ' Clearing it keeps rows from piling up across calls. Errors are ignored, so a failure
+        ' Clearing it keeps rows from piling up across calls. An error is shown, and a failure
         ' returns an empty table.
         dtCodigo.Rows.Clear()
         ser.Abrir(sqlc)
@@ -136,7 +136,7 @@ Public Class UnidadMedida
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCodigo)
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -157,7 +157,7 @@ WHERE CODMEDIDA = " & codigo & ""
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
