@@ -429,7 +429,7 @@ Public Class IngresoDerivadosProductosTerminados
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
         Return mensaje
