@@ -421,7 +421,7 @@ Public Class IngresoDerivadosProductosTerminaodos2_0
             MsgBox(ex.ToString)
         Finally
             ' dr here can still be left over from an earlier call if ExecuteReader throws.
-            dr.Close()
+            If Not dr Is Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
     End Function
