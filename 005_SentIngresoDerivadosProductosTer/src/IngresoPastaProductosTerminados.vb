@@ -425,7 +425,7 @@ Public Class IngresoPastaProductosTerminados
         Finally
             ' Runs even after an early Return, so the reader is always closed before the
             ' connection.
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
         Return mensaje
