@@ -407,7 +407,7 @@ Public Class IngresoPreMezclaProductosTerminados
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If Not dr Is Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
         Return mensaje
@@ -465,7 +465,7 @@ Public Class IngresoPreMezclaProductosTerminados
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If Not dr Is Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
         Return 0
