@@ -93,12 +93,13 @@ Public Class ProduccionGraseriaProduccion
                     Return False
                 End If
             Catch
+                Throw
             Finally
                 ' Runs after either Return, closing the reader before its connection.
                 dr.Close()
-                ser.Cerrar(sqlc)
             End Try
         Finally
+            ser.Cerrar(sqlc)
         End Try
     End Function
 
@@ -180,6 +181,7 @@ Public Class ProduccionGraseriaProduccion
             da = New SqlDataAdapter(cmd)
             da.Fill(dt)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
