@@ -61,10 +61,10 @@ Public Class Inventario
             ' for this company, owning branch, machine IP and voucher type. The loop then skips
             ' numbers already used by that voucher type. Example: ULTIMO 41 with 42 and 43 taken
             ' gives 44, and 44 is written back to ULTIMO. When DETPC has no matching row, the
-            ' subquery returns no row, so @NUMORDEN is NULL rather than 1.
+            ' subquery returns no row, and ISNULL makes @NUMORDEN start at 1.
             sql = "DECLARE @EXISTE NUMERIC(18), @CONDICION INTEGER, @NUMEROCOMPROBANTE NUMERIC(18), @NUMORDEN INTEGER, @CODIGO AS NUMERIC(18) " & _
             "SET @CODIGO = (SELECT ISNULL(MAX(CODINVENTARIO), 0) + 1 FROM INVENTARIO) " & _
-            "SET  @CONDICION = 10 SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigoEmpresa & " AND D.CODSUCURSAL = " & codSucursalPertenece & " AND D.IP = @pIpMaquina AND D.CODCOMPROBANTE = " & codigoComprobante & ") WHILE @CONDICION = 10" & _
+            "SET  @CONDICION = 10 SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigoEmpresa & " AND D.CODSUCURSAL = " & codSucursalPertenece & " AND D.IP = @pIpMaquina AND D.CODCOMPROBANTE = " & codigoComprobante & "),1) WHILE @CONDICION = 10" & _
                    " 	BEGIN" & _
                    " 		SELECT @EXISTE=ISNULL(MAX(CODINVENTARIO),0) FROM INVENTARIO" & _
                    "        WHERE NUMINVENTARIO = @NUMORDEN AND CODCOMPROBANTE = " & codigoComprobante & _
@@ -375,7 +375,7 @@ Public Class Inventario
         Return dtDescripcion
     End Function
     ''' <summary>
-    ''' Errors are swallowed, so a failure returns an empty or partly filled table. LOTE is the
+    ''' Errors are passed to the caller. LOTE is the
     ''' highest lot among the packaging rows of the same product, or "".
     ''' </summary>
     Public Function DsRecorrerDetalle(ByVal codigoInventario As Long) As DataTable
@@ -396,7 +396,7 @@ Public Class Inventario
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDetalle)
         Catch ex As Exception
-
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -849,12 +849,13 @@ Public Class Inventario
         myTrans = sqlc.BeginTransaction(IsolationLevel.ReadCommitted, "CerrarInvParcial")
         cmd.Connection = sqlc
         cmd.Transaction = myTrans
+        Try
         ' Builds the first day of the close month as text. Example: month 3 of year Y gives
         ' "01/3/Y". CDate reads fecha with the current culture. The result is pasted into the SQL
         ' as a literal, so SQL Server's date format decides how it is read.
         Dim fechaActual As String = "01/" & CDate(fecha).Month.ToString & "/" & CDate(fecha).Year.ToString
         Dim codigoMoneda As Long
-        ' These lookups run before the Try. An exception here is not handled by the Catch or
+        ' These lookups run inside the Try. An exception here is handled by the Catch and
         ' Finally below. Rows(0) throws when no rate row comes back.
         codigoMoneda = objFuncion.Validar_Tabla("MONEDA1", "CONFIGURACION", "CODEMPRESA", codigoEmpresa, codigoEmpresa)
         Dim dtCotizacion As New DataTable
@@ -871,7 +872,6 @@ Public Class Inventario
         Cotizacion2venta = dtCotizacion.Rows(0).Item("Cotizacion2venta")
         Cotizacion2venta = Cotizacion2venta.Replace(".", "")
         Cotizacion2venta = Cotizacion2venta.Replace(",", ".")
-        Try
             cmd.Parameters.Clear()
             AgregarParametro("@pFecha", fecha)
             sql = ""
