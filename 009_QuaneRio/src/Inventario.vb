@@ -57,7 +57,7 @@ Public Class Inventario
                   "@NUMORDEN INTEGER, @CODIGO AS NUMERIC(18) " & _
                   "SET @CODIGO = (SELECT ISNULL(MAX(CODINVENTARIO), 0) + 1 FROM INVENTARIO) " & _
                   "SET  @CONDICION = 10 " & _
-                  "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigoEmpresa & " AND D.CODSUCURSAL = " & codSucursalPertenece & " AND D.IP = '" & Replace(Ipmaquina, "'", "''") & "' AND D.CODCOMPROBANTE = " & codigoComprobante & ") " & _
+                  "SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigoEmpresa & " AND D.CODSUCURSAL = " & codSucursalPertenece & " AND D.IP = '" & Replace(Ipmaquina, "'", "''") & "' AND D.CODCOMPROBANTE = " & codigoComprobante & "), 1) " & _
                   "WHILE @CONDICION = 10 " & _
                   "	BEGIN " & _
                   "		SELECT @EXISTE=ISNULL(MAX(CODINVENTARIO),0) FROM INVENTARIO " & _
