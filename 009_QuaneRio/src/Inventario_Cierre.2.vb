@@ -22,6 +22,7 @@ Partial Public Class Inventario_Cierre
         cnn = New SqlClient.SqlConnection
         cmd2 = New SqlCommand
         cnn = ser.Abrir()
+        Dim cnnTrans As SqlConnection = cnn
         Dim trans As SqlTransaction = _
         cnn.BeginTransaction(IsolationLevel.ReadCommitted, "CierreInventario")
         cmd2.Connection = cnn
@@ -97,7 +98,7 @@ Partial Public Class Inventario_Cierre
                End While
 
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
                 ser1.Cerrar(cnn1)
@@ -215,6 +216,7 @@ Partial Public Class Inventario_Cierre
 
         Finally
             ser.Cerrar(cnn)
+            If Not cnnTrans Is cnn Then ser.Cerrar(cnnTrans)
         End Try
     End Function
 
@@ -259,6 +261,8 @@ Partial Public Class Inventario_Cierre
                                             ByVal fecha As String) As Long
         cnn = New SqlClient.SqlConnection
         cnn = ser.Abrir()
+        Dim cnnTrans As SqlConnection = cnn
+        Dim cnnLectura As SqlConnection = Nothing
 
         ' This local cmd hides the class field cmd, which the read methods reassign, so it keeps
         ' its transaction.
@@ -330,6 +334,7 @@ Partial Public Class Inventario_Cierre
 
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
                 ser1.Cerrar(cnn1)
@@ -339,6 +344,7 @@ Partial Public Class Inventario_Cierre
             'INVENTARIO STOCK SISTEMA
             Dim re As SqlDataReader
             re = LeerInventarioParcial(codigo_empresa, codigo_sucursal, 0, 0, 0, 0, 0, 0)
+            cnnLectura = cnn
 
             If re.HasRows = True Then
                 Dim _Numero As Long = 0
@@ -423,6 +429,8 @@ Partial Public Class Inventario_Cierre
             Return 1
         Finally
             ser.Cerrar(cnn)
+            If Not cnnLectura Is Nothing AndAlso Not cnnLectura Is cnn Then ser.Cerrar(cnnLectura)
+            If Not cnnTrans Is cnn Then ser.Cerrar(cnnTrans)
         End Try
     End Function
 
