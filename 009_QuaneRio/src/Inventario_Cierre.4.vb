@@ -219,7 +219,7 @@ Partial Public Class Inventario_Cierre
                     cmd2.ExecuteNonQuery()
                 End If
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
             End Try
@@ -326,7 +326,7 @@ Partial Public Class Inventario_Cierre
                 End If
 
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
                 ' Both reading phases are done, so cnn1 is closed. Everything below uses cnn and
