@@ -13,9 +13,6 @@ Partial Public Class Inventario_Cierre
     ''' does not exist for that company.
     ''' </summary>
     Public Function Productos_Datos(ByVal codigo_de_producto As Long, ByVal codigo_empresa As Long, ByVal codigo_sucursal As Long, ByVal codigo_tipocli As Long, ByVal codigo_moneda As Long) As DataTable
-        ' A table returned by an earlier call is this same field, so calling again empties that
-        ' caller's rows before a new table is made.
-        dt.Rows.Clear()
         cnn = New SqlConnection
         cnn = ser.Abrir
         da = New SqlDataAdapter
@@ -60,8 +57,11 @@ Partial Public Class Inventario_Cierre
         ' so Cerrar is still called afterward.
         da = New SqlDataAdapter(sql, cnn)
         dt = New DataTable
-        da.Fill(dt)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(dt)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return dt
     End Function
 
