@@ -132,7 +132,7 @@ Partial Public Class Inventario_Cierre
                             Me.sql = "INSERT INTO INVENTARIODIFERENCIA(CODDIFERENCIA, CODSUCURSAL, CODPRODUCTO, FECHACIERRE, CANTIDADENCONTRADA, STOCKACTUAL, COSTOPPALCIERRE, TIPOINVENTARIO, CODUSUARIO, CODEMPRESA, FECGRA, FECHAVCTO, LOTE) VALUES(" & codDiferencia & ", " & codigo_sucursal & ", " & CodProdAux & _
                                     ", @pFecha, " & CantContada & ", " & CantStock & ", " & CostoOPal & ", 0, " & codigo_usuario & ", " & codigo_empresa & _
                                      ", GETDATE(), @pFechaVcto, @pLote)"
-                            AsignarLoteVencimiento(com, dt.Rows(i1).Item("FECHAVCTO") & "", dt.Rows(i1).Item("LOTE") & "")
+                            AsignarLoteVencimiento(com, dt.Rows(i1 - 1).Item("FECHAVCTO") & "", dt.Rows(i1 - 1).Item("LOTE") & "")
                             com.CommandText = sql
                             com.ExecuteNonQuery()
                             codDiferencia = codDiferencia + 1
@@ -208,7 +208,7 @@ Partial Public Class Inventario_Cierre
                     AsignarLoteVencimiento(com, fechaVcto, Lote)
                 Else
                     Me.sql = "INSERT INTO INVENTARIODIFERENCIA(CODDIFERENCIA, CODSUCURSAL, CODPRODUCTO, FECHACIERRE, CANTIDADENCONTRADA, STOCKACTUAL, COSTOPPALCIERRE, TIPOINVENTARIO, CODUSUARIO, CODEMPRESA, FECGRA) VALUES(" & codDiferencia & ", " & codigo_sucursal & ", " & CodProdAux & _
-                        ", @pFecha, " & CantContadaStr & ", " & CantStockStr & ", " & CostoOpal & ", 0, " & codigo_usuario & ", " & codigo_empresa & ", GETDATE())"
+                        ", @pFecha, " & CantContada & ", " & CantStock & ", " & CostoOpal & ", 0, " & codigo_usuario & ", " & codigo_empresa & ", GETDATE())"
                 End If
                 com.CommandText = sql
                 com.ExecuteNonQuery()
@@ -272,8 +272,8 @@ Partial Public Class Inventario_Cierre
                                         ' NUMAJUSTE is DETPC.ULTIMO+1 for this company, branch,
                                         ' machine IP and voucher type, and ULTIMO is then advanced
                                         ' so the next voucher gets the following number.
-                                        ' TOTALCOSTOAJUSTE starts at 0 and then gets Absoluto2
-                                        ' added. A stock row above zero is posted with concept
+                                        ' TOTALCOSTOAJUSTE starts at 0 and then gets the cost of
+                                        ' Cantidad6 added. A stock row above zero is posted with concept
                                         ' @pMas and TIPOAJUSTE 1, and its booked quantity
                                         ' Cantidad6 is the adjusted quantity.
                                         sqlAjustePositivo = "DECLARE @NUMERO NUMERIC(9), @CODAJUSTE NUMERIC(9) " & vbCrLf & _
@@ -285,7 +285,7 @@ Partial Public Class Inventario_Cierre
                                                             codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @pCodComprobante, @numero, @pFecha, @pMas, 1, @pCotizacion1, @pCotizacion2, 0, '" & strFecha & "') " & vbCrLf
                                         sqlAjustePositivo = sqlAjustePositivo & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @pIpMaquina AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @pCodComprobante " & vbCrLf
                                         sqlAjustePositivo = sqlAjustePositivo & "INSERT INTO AJUSTEDETALLE(CODPRODUCTO, CODAJUSTE, CANTIDADAJUSTE, COSTOPROMEDIO, COSTOULTIMO, FECHAVCTO, LOTE, LINEANUMERO) VALUES " & "(" & dt.Rows(a).Item("CODPRODUCTO") & ", @CODAJUSTE, " & Cantidad6 & ", " & CostoOpal & ", " & CostoOpal & ", @pFechaVcto, @pLote, " & cantidad & ") "
-                                        sqlAjustePositivo = sqlAjustePositivo & "UPDATE AJUSTE SET TOTALCOSTOAJUSTE = TOTALCOSTOAJUSTE + " & Absoluto2 & " WHERE CODAJUSTE = @CODAJUSTE " & vbCrLf
+                                        sqlAjustePositivo = sqlAjustePositivo & "UPDATE AJUSTE SET TOTALCOSTOAJUSTE = TOTALCOSTOAJUSTE + ABS(" & Cantidad6 & " * " & CostoOpal & ") WHERE CODAJUSTE = @CODAJUSTE " & vbCrLf
                                     End If
                                     If dt1.Rows(i5).Item("CANTIDAD") < 0 Then
                                         Cantidad6 = dt1.Rows(i5).Item("CANTIDAD")
@@ -305,13 +305,13 @@ Partial Public Class Inventario_Cierre
                                                             codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @pCodComprobante, @numero, @pFecha, @pMenos,0, @pCotizacion1, @pCotizacion2, 0, '" & strFecha & "') " & vbCrLf
                                         sqlAjusteNegativo = sqlAjusteNegativo & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @pIpMaquina AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @pCodComprobante " & vbCrLf
                                         sqlAjusteNegativo = sqlAjusteNegativo & "INSERT INTO AJUSTEDETALLE(CODPRODUCTO, CODAJUSTE, CANTIDADAJUSTE, COSTOPROMEDIO, COSTOULTIMO, FECHAVCTO, LOTE, LINEANUMERO) VALUES " & "(" & dt.Rows(a).Item("CODPRODUCTO") & ", @CODAJUSTEM, " & Cantidad6 & ", " & CostoOpal & ", " & CostoOpal & ", @pFechaVcto, @pLote, " & cantidad & ") "
-                                        sqlAjusteNegativo = sqlAjusteNegativo & "UPDATE AJUSTE SET TOTALCOSTOAJUSTE = TOTALCOSTOAJUSTE + " & Absoluto2 & " WHERE CODAJUSTE = @CODAJUSTEM " & vbCrLf
+                                        sqlAjusteNegativo = sqlAjusteNegativo & "UPDATE AJUSTE SET TOTALCOSTOAJUSTE = TOTALCOSTOAJUSTE + ABS(" & Cantidad6 & " * " & CostoOpal & ") WHERE CODAJUSTE = @CODAJUSTEM " & vbCrLf
                                     End If
 
-                                    ' The voucher detail takes lot and expiry from count row a,
-                                    ' while the zeroing below takes them from stock row i5. That
-                                    ' is why the parameters are set twice for each stock row.
-                                    AsignarLoteVencimiento(com, dt.Rows(a).Item("FECHAVCTO") & "", dt.Rows(a).Item("LOTE") & "")
+                                    ' The voucher detail and the zeroing below both take lot and
+                                    ' expiry from stock row i5. The parameters are set again
+                                    ' before the zeroing.
+                                    AsignarLoteVencimiento(com, dt1.Rows(i5).Item("FECHAVCTO") & "", dt1.Rows(i5).Item("LOTE") & "")
                                     If sqlAjustePositivo <> "" Then
                                         com.CommandText = sqlAjustePositivo
                                         com.ExecuteNonQuery()
@@ -399,6 +399,7 @@ Partial Public Class Inventario_Cierre
                             End If
                         End If
                     Catch ex As Exception
+                        Throw
                     End Try
                     CodProdAux = dt.Rows(a).Item("CODPRODUCTO")
                 Next
@@ -503,6 +504,7 @@ Partial Public Class Inventario_Cierre
                                 dr.Close()
                             End Try
 
+                            CodProd = dt.Rows(i).Item("CANTIDADENCONTRADA")
                             If existe = 0 Then
                                 sql = ""
                                 sql = "INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) VALUES (" & dt.Rows(i).Item("Codproducto") & ", " & codigo_sucursal & ", " & CodProd & ", 0, @pFecha, '" & strFecha & "')"
@@ -551,7 +553,7 @@ Partial Public Class Inventario_Cierre
                     CodProdAux = dt.Rows(i).Item("CODPRODUCTO")
                 Next
                 ' After the loop, the last product is written to PRODUCTOSUCURSAL once more, with
-                ' constante taken from the last row.
+                ' the counted total when it manages expiry and constante from the last row otherwise.
                 sql = ""
                 sql = "select isnull(codproducto,0) as existe from productosucursal where codsucursal = " & codigo_sucursal & " and codproducto = " & CodProdAux & " "
                 com.CommandText = sql
@@ -570,6 +572,9 @@ Partial Public Class Inventario_Cierre
                     dr.Close()
                 End Try
 
+                If flag = 1 Then
+                    constante = CodProd
+                End If
                 If existe = 0 Then
                     sql = ""
                     sql = "INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) VALUES (" & CodProdAux & ", " & codigo_sucursal & ", " & constante & ", 0, @pFecha, '" & strFecha & "')"
@@ -580,7 +585,7 @@ Partial Public Class Inventario_Cierre
                 com.CommandText = sql
                 com.ExecuteNonQuery()
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 ' cnn1 is closed here whether reading succeeded or not. It is only used for reads.
                 ser1.Cerrar(cnn1)
@@ -593,6 +598,7 @@ Partial Public Class Inventario_Cierre
                 com.CommandText = sql
                 com.ExecuteNonQuery()
             Loop
+            drInventario.Close()
             ' Only here do the writes made through com become permanent. A return of 0 means the
             ' transaction committed.
             cnnx.Commit() ' Attempt to commit the transaction.
