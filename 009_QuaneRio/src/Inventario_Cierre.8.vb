@@ -32,6 +32,7 @@ Partial Public Class Inventario_Cierre
         cmd.Parameters.AddWithValue("@IPMAQUINA", If(IpMaquina, ""))
         cmd.Parameters.AddWithValue("@CODCOMPROBANTE", If(CodComprobante, ""))
         cmd.Parameters.AddWithValue("@MAS", If(Mas, ""))
+        cmd.Parameters.AddWithValue("@MENOS", If(Menos, ""))
         cmd.Parameters.AddWithValue("@COTIZACION1", If(cotizacion1, ""))
         cmd.Parameters.AddWithValue("@COTIZACION2", If(cotizacion2, ""))
         ' @LOTE is one shared parameter. Every statement that uses it must set it first, or it
@@ -173,8 +174,8 @@ Partial Public Class Inventario_Cierre
                             sql = "INSERT INTO INVENTARIODIFERENCIA(CODDIFERENCIA, CODSUCURSAL, CODPRODUCTO, " & _
                             "FECHACIERRE, CANTIDADENCONTRADA, STOCKACTUAL, COSTOPPALCIERRE, TIPOINVENTARIO, CODUSUARIO, CODEMPRESA, FECGRA, FECHAVCTO, LOTE, CODINVENTARIOAPERTURA) " & _
                             "VALUES(" & codDiferencia & ", " & codigo_sucursal & ", " & codproductoDif & ", " & _
-                            "@FECHA, " & cantidadencontradaDif & ", " & cantidadactualDif & ", " & costoppal & ", 0, " & codigo_usuario & ", " & codigo_empresa & ", '" & FechaGrab & "', '" & DT_Detalle.Rows(i).Item("FECHAVCTO") & "', @LOTE, " & _Apertura & ")"
-                            cmd.Parameters("@LOTE").Value = DT_Detalle.Rows(i).Item("LOTE")
+                            "@FECHA, " & cantidadencontradaDif & ", " & cantidadactualDif & ", " & costoppal & ", 0, " & codigo_usuario & ", " & codigo_empresa & ", '" & FechaGrab & "', '" & DT_Detalle.Rows(i - 1).Item("FECHAVCTO") & "', @LOTE, " & _Apertura & ")"
+                            cmd.Parameters("@LOTE").Value = DT_Detalle.Rows(i - 1).Item("LOTE")
 
                             cmd.CommandText = sql
                             cmd.ExecuteNonQuery()
@@ -296,7 +297,12 @@ Partial Public Class Inventario_Cierre
                 ' absent from the count, so an uncounted batch ends with no stock.
                 For G = 0 To DT_Detalle.Rows.Count - 1
                     sql = ""
-                    sql = "UPDATE PRODUCTOSUCURSALVENCIMIENTO SET CANTIDAD = 0 WHERE CODPRODUCTO = " & DT_Detalle.Rows(G).Item("CODPRODUCTO") & " AND CODSUCURSAL = " & codigo_sucursal & " "
+                    ' The first row of each product keeps the batch stock as STOCKINICIAL before
+                    ' it is zeroed.
+                    If G = 0 OrElse DT_Detalle.Rows(G).Item("CODPRODUCTO") <> DT_Detalle.Rows(G - 1).Item("CODPRODUCTO") Then
+                        sql = "UPDATE PRODUCTOSUCURSALVENCIMIENTO SET STOCKINICIAL = CANTIDAD WHERE CODPRODUCTO = " & DT_Detalle.Rows(G).Item("CODPRODUCTO") & " AND CODSUCURSAL = " & codigo_sucursal & " " & vbCrLf
+                    End If
+                    sql = sql & "UPDATE PRODUCTOSUCURSALVENCIMIENTO SET CANTIDAD = 0 WHERE CODPRODUCTO = " & DT_Detalle.Rows(G).Item("CODPRODUCTO") & " AND CODSUCURSAL = " & codigo_sucursal & " "
                     cmd.CommandText = sql
                     cmd.ExecuteNonQuery()
 
@@ -305,27 +311,30 @@ Partial Public Class Inventario_Cierre
                 'GRABA EL TOTAL
 
                 codproductoDif = "0"
-                ' CantAcum is Long, so a fractional count is rounded to a whole unit when stored
-                ' (2,5 becomes 2, rounding to even).
-                Dim CantAcum As Long = 0
+                ' CantAcum is Decimal, so a fractional count is kept and written with a dot
+                ' decimal separator.
+                Dim CantAcum As Decimal = 0
                 Cantidad = CStr(0)
 
                 For w = 0 To DT_Detalle.Rows.Count - 1
 
                     cmd.Parameters("@LOTE").Value = DT_Detalle.Rows(w).Item("LOTE")
+                    valor = sentFuncion.ExecuteScalar("SELECT MANEJAVENC FROM PRODUCTOS WHERE CODPRODUCTO = " & DT_Detalle.Rows(w).Item("CODPRODUCTO"))
                     sql = ""
                     If CDbl(valor) = 1 Then
-                        sql = "UPDATE PRODUCTOSUCURSALVENCIMIENTO SET STOCKINICIAL = CANTIDAD " & _
-                        "WHERE CODPRODUCTO = " & DT_Detalle.Rows(w).Item("CODPRODUCTO") & " AND CODSUCURSAL = " & codigo_sucursal & " AND FECHAVCTO = '" & DT_Detalle.Rows(w).Item("FECHAVCTO") & "' AND LOTE = @LOTE " & vbCrLf
-                        sql = sql & "UPDATE PRODUCTOSUCURSALVENCIMIENTO SET CANTIDAD = 0 WHERE CODPRODUCTO = " & DT_Detalle.Rows(w).Item("CODPRODUCTO") & " AND CODSUCURSAL = " & codigo_sucursal & " AND FECHAVCTO = '" & DT_Detalle.Rows(w).Item("FECHAVCTO") & "' AND LOTE = @LOTE "
+                        sql = "UPDATE PRODUCTOSUCURSALVENCIMIENTO SET CANTIDAD = 0 WHERE CODPRODUCTO = " & DT_Detalle.Rows(w).Item("CODPRODUCTO") & " AND CODSUCURSAL = " & codigo_sucursal & " AND FECHAVCTO = '" & DT_Detalle.Rows(w).Item("FECHAVCTO") & "' AND LOTE = @LOTE "
                     End If
                     ' STOCKINICIAL takes CANTIDAD before the next statement zeroes CANTIDAD.
-                    ' Swapping the two would store 0.
-                    sql = sql & "UPDATE PRODUCTOSUCURSAL SET STOCKINICIAL = CANTIDAD WHERE CODPRODUCTO = " & DT_Detalle.Rows(w).Item("CODPRODUCTO") & " AND CODSUCURSAL = " & codigo_sucursal & " " & vbCrLf
-                    sql = sql & "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = 0 WHERE CODPRODUCTO = " & DT_Detalle.Rows(w).Item("CODPRODUCTO") & " AND CODSUCURSAL = " & codigo_sucursal & " "
+                    ' Swapping the two would store 0. Only the first row of a product does this.
+                    If DT_Detalle.Rows(w).Item("CODPRODUCTO") <> codproductoDif Then
+                        sql = sql & "UPDATE PRODUCTOSUCURSAL SET STOCKINICIAL = CANTIDAD WHERE CODPRODUCTO = " & DT_Detalle.Rows(w).Item("CODPRODUCTO") & " AND CODSUCURSAL = " & codigo_sucursal & " " & vbCrLf
+                        sql = sql & "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = 0 WHERE CODPRODUCTO = " & DT_Detalle.Rows(w).Item("CODPRODUCTO") & " AND CODSUCURSAL = " & codigo_sucursal & " "
+                    End If
 
-                    cmd.CommandText = sql
-                    cmd.ExecuteNonQuery()
+                    If sql <> "" Then
+                        cmd.CommandText = sql
+                        cmd.ExecuteNonQuery()
+                    End If
 
                     If codproductoDif = "0" Then codproductoDif = DT_Detalle.Rows(w).Item("CODPRODUCTO")
 
@@ -409,11 +418,11 @@ Partial Public Class Inventario_Cierre
                             If entro = 0 Then
                                 'inserta por primera vez
                                 sql = ""
-                                sql = "INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) VALUES (" & DT_Detalle.Rows(w).Item("Codproducto") & ", " & codigo_sucursal & ", " & CantAcum & ", 0, @FECHA, '" & strFecha & "')"
+                                sql = "INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) VALUES (" & DT_Detalle.Rows(w).Item("Codproducto") & ", " & codigo_sucursal & ", " & CantAcum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", 0, @FECHA, '" & strFecha & "')"
                             Else
                                 'actualiza
                                 sql = ""
-                                sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = " & CantAcum & ", ULTIMOINVENTARIO = @FECHA, FECGRA = '" & FechaGrab & "' WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = " & DT_Detalle.Rows(w).Item("Codproducto") & " "
+                                sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = " & CantAcum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", ULTIMOINVENTARIO = @FECHA, FECGRA = '" & FechaGrab & "' WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = " & DT_Detalle.Rows(w).Item("Codproducto") & " "
                             End If
 
                             cmd.CommandText = sql
@@ -491,11 +500,11 @@ Partial Public Class Inventario_Cierre
                             If entro = 0 Then
                                 'inserta por primera vez
                                 sql = ""
-                                sql = "INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) VALUES (" & DT_Detalle.Rows(w).Item("Codproducto") & ", " & codigo_sucursal & ", " & CantAcum & ", 0, @FECHA, '" & strFecha & "')"
+                                sql = "INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) VALUES (" & DT_Detalle.Rows(w).Item("Codproducto") & ", " & codigo_sucursal & ", " & CantAcum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", 0, @FECHA, '" & strFecha & "')"
                             Else
                                 'actualiza
                                 sql = ""
-                                sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = " & CantAcum & ", ULTIMOINVENTARIO = @FECHA, FECGRA = '" & FechaGrab & "' WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = " & DT_Detalle.Rows(w).Item("Codproducto") & " "
+                                sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = " & CantAcum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", ULTIMOINVENTARIO = @FECHA, FECGRA = '" & FechaGrab & "' WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = " & DT_Detalle.Rows(w).Item("Codproducto") & " "
                             End If
 
                             cmd.CommandText = sql
@@ -581,11 +590,11 @@ Partial Public Class Inventario_Cierre
                 If entro = 0 Then
                     'inserta por primera vez
                     sql = ""
-                    sql = "INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) VALUES (" & codproductoDif & ", " & codigo_sucursal & ", " & CantAcum & ", 0, @FECHA, '" & strFecha & "')"
+                    sql = "INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) VALUES (" & codproductoDif & ", " & codigo_sucursal & ", " & CantAcum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", 0, @FECHA, '" & strFecha & "')"
                 Else
                     'actualiza
                     sql = ""
-                    sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = " & CantAcum & ", ULTIMOINVENTARIO = @FECHA, FECGRA = '" & FechaGrab & "' WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = " & codproductoDif & " "
+                    sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = " & CantAcum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", ULTIMOINVENTARIO = @FECHA, FECGRA = '" & FechaGrab & "' WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = " & codproductoDif & " "
                 End If
 
                 cmd.CommandText = sql
@@ -636,17 +645,17 @@ Partial Public Class Inventario_Cierre
                     StrCostoActual = StrCostoActual.Replace(".", "")
                     StrCostoActual = StrCostoActual.Replace(",", ".")
 
-                    ' CANTIDADAJUSTE gets the counted quantity, while the total cost uses the
-                    ' difference. Counted 8, stock 10 and cost 2,5 give CANTIDADAJUSTE 8 and
+                    ' CANTIDADAJUSTE and the total cost both use the difference. Counted 8,
+                    ' stock 10 and cost 2,5 give CANTIDADAJUSTE 2 and
                     ' TOTALCOSTOAJUSTE |8 - 10| x 2,5 = 5.
-                    CantidadENCString = CostoDiferencia.ToString
+                    CantidadENCString = Math.Abs(CostosDif).ToString
                     CantidadENCString = CantidadENCString.Replace(".", "").Replace(",", ".")
 
                     'GRABA AJUSTE CABECERA
                     Try
 
-                        ' If this batch fails, the adjustment is dropped without notice and the
-                        ' loop moves on to the next row.
+                        ' If this batch fails, the error is passed on and the whole close is
+                        ' rolled back.
                         sqlAjuste = ""
 
                         ' Each counted row gets its own AJUSTE. @CODAJUSTE is MAX+1 over AJUSTE,
@@ -657,7 +666,7 @@ Partial Public Class Inventario_Cierre
                         sqlAjuste = "DECLARE @NUMERO NUMERIC(9), @CODAJUSTE NUMERIC(9) " & vbCrLf & _
                         "SET @CODAJUSTE = (SELECT ISNULL(MAX(CODAJUSTE),0)+1 FROM AJUSTE) " & vbCrLf & _
                         "SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & " AND D.IP = @IPMAQUINA AND D.CODCOMPROBANTE = @CODCOMPROBANTE) " & vbCrLf & _
-                        "INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) VALUES (@CODAJUSTE, " & codmoneda & ", " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @CODCOMPROBANTE, @numero, @FECHA, @MAS, 1, @COTIZACION1, @COTIZACION2, 0, '" & strFecha & "') " & vbCrLf
+                        "INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) VALUES (@CODAJUSTE, " & codmoneda & ", " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @CODCOMPROBANTE, @numero, @FECHA, " & If(CostosDif < 0, "@MENOS, 0", "@MAS, 1") & ", @COTIZACION1, @COTIZACION2, 0, '" & strFecha & "') " & vbCrLf
                         ' ULTIMO advances in the same batch as the header insert, so the next
                         ' row's adjustment takes the following number.
                         sqlAjuste = sqlAjuste & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @IPMAQUINA AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @CODCOMPROBANTE " & vbCrLf
@@ -684,15 +693,16 @@ Partial Public Class Inventario_Cierre
                         sqlAjuste = ""
                         Mensaje = ""
                     Catch ex As Exception
+                        Throw
                     End Try
                     codproductoDif = DT_Detalle.Rows(i).Item("CODPRODUCTO")
 
                 Next
 
             Catch ex As Exception
-                ' The error is shown and not rethrown, so statements already run on tra are still
-                ' committed below.
-                MsgBox(ex.ToString)
+                ' The error is rethrown, so the outer handler rolls back the statements
+                ' already run on tra and shows it.
+                Throw
             Finally
                 ' cnn1 is closed whether this block failed or not, before the counts are marked
                 ' closed.
@@ -702,13 +712,17 @@ Partial Public Class Inventario_Cierre
             Dim DT_Cabecera As SqlDataReader
             DT_Cabecera = LeerInventarioParcialCabecera(codigo_empresa, codigo_sucursal)
 
-            Do While DT_Cabecera.Read
-                ' ESTADO = 1 takes these counts out of the ESTADO <> 1 filter of the opening
-                ' query, so a later close does not load them again. A rollback leaves them open.
-                sql = "UPDATE INVENTARIO SET ESTADO = 1 WHERE CODINVENTARIO = " & DT_Cabecera("codinventario") & " "
-                cmd.CommandText = sql
-                cmd.ExecuteNonQuery()
-            Loop
+            Try
+                Do While DT_Cabecera.Read
+                    ' ESTADO = 1 takes these counts out of the ESTADO <> 1 filter of the opening
+                    ' query, so a later close does not load them again. A rollback leaves them open.
+                    sql = "UPDATE INVENTARIO SET ESTADO = 1 WHERE CODINVENTARIO = " & DT_Cabecera("codinventario") & " "
+                    cmd.CommandText = sql
+                    cmd.ExecuteNonQuery()
+                Loop
+            Finally
+                DT_Cabecera.Close()
+            End Try
 
             tra.Commit()
 
