@@ -78,15 +78,15 @@ ByVal DesdeTipo As String, ByVal HastaTipo As String, ByVal _Apertura As Long) A
                                 "LEFT OUTER JOIN PRODUCTOSUCURSAL PS ON P.CODPRODUCTO = PS.CODPRODUCTO " & _
                                 " AND PS.CODSUCURSAL = " & codigo_sucursal & _
                   " WHERE I.ESTADO <> 1 AND I.TIPOINVENTARIO = 0 AND I.CODSUCURSAL = " & codigo_sucursal & " AND I.CODEMPRESA = " & codigo_empresa & _
-" /*AND P.CODFAMILIA BETWEEN " & DesdeFlia & " AND " & HastaFlia & " AND P.CODLINEA BETWEEN " & DesdeLinea & " AND " & HastaLinea & _
-  "  AND P.CODRUBRO BETWEEN " & DesdeTipo & " AND " & HastaTipo & "*/ GROUP BY " & _
+" /*AND P.CODFAMILIA BETWEEN " & TextoComentario(DesdeFlia) & " AND " & TextoComentario(HastaFlia) & " AND P.CODLINEA BETWEEN " & TextoComentario(DesdeLinea) & " AND " & TextoComentario(HastaLinea) & _
+  "  AND P.CODRUBRO BETWEEN " & TextoComentario(DesdeTipo) & " AND " & TextoComentario(HastaTipo) & "*/ GROUP BY " & _
                   "ID.CODPRODUCTO, ID.FECHAVCTO, ID.LOTE, I.CODINVENTARIOAPERTURA /*UNION  /*ACA ENTRAN LOS NEGATIVOS Y POSITIVOS QUE NO ESTAN EN EL " & _
                   "INVENTARIO*/ " & _
                   "SELECT PS.CODPRODUCTO AS CODPRODUCTO, 0 AS CANTIDADENCONTRADA, ISNULL(PS.CANTIDAD, 0) AS STOCKACTUAL, Case ISNULL(P.COSTOPP, 0) WHEN 0 THEN P.ULTIMOCOSTO ELSE P.COSTOPP END  AS COSTOPPALCIERRE, ISNULL(PS.LOTE,'') AS LOTE, " & _
                   "CONVERT(VARCHAR(10),PS.FECHAVCTO,103) AS FECHAVCTO " & _
                   "FROM PRODUCTOSUCURSALVENCIMIENTO PS  INNER JOIN PRODUCTOS P ON PS.CODPRODUCTO = P.CODPRODUCTO " & _
-                                " AND PS.CODSUCURSAL = " & codigo_sucursal & " /*AND P.CODFAMILIA BETWEEN " & DesdeFlia & " AND " & HastaFlia & " AND P.CODLINEA BETWEEN " & DesdeLinea & " AND " & HastaLinea & _
-  " AND P.CODRUBRO BETWEEN " & DesdeTipo & " AND " & HastaTipo & "*/" & _
+                                " AND PS.CODSUCURSAL = " & codigo_sucursal & " /*AND P.CODFAMILIA BETWEEN " & TextoComentario(DesdeFlia) & " AND " & TextoComentario(HastaFlia) & " AND P.CODLINEA BETWEEN " & TextoComentario(DesdeLinea) & " AND " & TextoComentario(HastaLinea) & _
+  " AND P.CODRUBRO BETWEEN " & TextoComentario(DesdeTipo) & " AND " & TextoComentario(HastaTipo) & "*/" & _
                   " and ps.codproducto not in (select codproducto from INVENTARIODETALLE ID, Inventario I  " & _
               " WHERE(i.CODINVENTARIO = ID.CODINVENTARIO And i.ESTADO <> 1)  AND I.TIPOINVENTARIO = 0 AND I.CODSUCURSAL = " & codigo_sucursal & " " & _
                    " AND I.CODEMPRESA = " & codigo_empresa & " ) */ ORDER BY CODPRODUCTO"
@@ -140,6 +140,7 @@ ByVal DesdeTipo As String, ByVal HastaTipo As String, ByVal _Apertura As Long) A
                         sentFFF = 1
                     End If
                     sql = ""
+                    codDiferencia = max.ExecuteScalar("SELECT CODDIFERENCIA FROM INVENTARIODIFERENCIA WHERE CODPRODUCTO = " & dataTable.Rows(i).Item("CODPRODUCTO") & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODINVENTARIOAPERTURA = " & dataTable.Rows(i).Item("CODINVENTARIOAPERTURA") & " ")
                     ' Adds the counted quantity to the stored difference record instead of
                     ' replacing it.
                     sql = "UPDATE INVENTARIODIFERENCIA SET CANTIDADENCONTRADA = (CANTIDADENCONTRADA + " & cantidad & ") WHERE CODDIFERENCIA = " & codDiferencia
@@ -252,7 +253,7 @@ ByVal DesdeTipo As String, ByVal HastaTipo As String, ByVal _Apertura As Long) A
                         End If
 
                     Catch ex As Exception
-
+                        Throw
                     End Try
 
                 Next
@@ -347,9 +348,9 @@ ByVal DesdeTipo As String, ByVal HastaTipo As String, ByVal _Apertura As Long) A
                 Next
 
             Catch ex As Exception
-                ' After this message, execution goes on to close the counts and commit whatever
-                ' cmd already ran inside trans.
-                MsgBox(ex.ToString)
+                ' The error goes on to the outer handler, which rolls back whatever cmd
+                ' already ran inside trans and shows it.
+                Throw
 
             Finally
                 ' cnn1 is closed here, before the counts are closed and the transaction commits.
@@ -365,6 +366,7 @@ ByVal DesdeTipo As String, ByVal HastaTipo As String, ByVal _Apertura As Long) A
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
             End While
+            dt75.Close()
 
             trans.Commit()
             Return 0
@@ -385,5 +387,9 @@ ByVal DesdeTipo As String, ByVal HastaTipo As String, ByVal _Apertura As Long) A
             ser.Cerrar(cnn)
         End Try
 
+    End Function
+
+    Private Function TextoComentario(ByVal valor As String) As String
+        Return If(valor, "").Replace("*", "").Replace("/", "")
     End Function
 End Class
