@@ -59,7 +59,7 @@ Partial Public Class Inventario_Cierre
             Cod_Maximo = 1
         End If
 
-        b = DateTime.Parse(Now, formato)
+        b = Now
         strFecha = b
         Dim myTrans As SqlTransaction
         '---Iniciamos una transacción
@@ -84,7 +84,7 @@ Partial Public Class Inventario_Cierre
                     & "VALUES (" & Cod_Maximo & ", " & codigo_moneda & ", " & codigo_usuario _
                     & ", " & codigo_empresa & ", " & codigo_sucursal _
                     & ", " & codigo_comprobante & ", @NUMINVENTARIO, @FECHAINVENTARIO" _
-                    & ", @TIPOINVENTARIO, @ESTADO, @COTIZACION1, @COTIZACION2, '" & strFecha & "') UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @IP AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = " & codigo_comprobante & ""
+                    & ", @TIPOINVENTARIO, @ESTADO, @COTIZACION1, @COTIZACION2, @FECGRA) UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @IP AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = " & codigo_comprobante & ""
             cmd.CommandText = sql
             ' Nothing is replaced with "" because SqlClient treats a parameter whose value is
             ' Nothing as not supplied.
@@ -95,6 +95,7 @@ Partial Public Class Inventario_Cierre
             cmd.Parameters.AddWithValue("@ESTADO", estado)
             cmd.Parameters.AddWithValue("@COTIZACION1", cotizacion1)
             cmd.Parameters.AddWithValue("@COTIZACION2", cotizacion2)
+            cmd.Parameters.AddWithValue("@FECGRA", b)
             cmd.ExecuteNonQuery()
             For i As Integer = 0 To detalles.Rows.Count - 1
                 ' Quantity and cost arrive as local-format text. Dots used as thousand separators
@@ -108,7 +109,7 @@ Partial Public Class Inventario_Cierre
                 costo = costo.Replace(",", ".")
                 sql = ""
                 ' Line FECGRA here is the server's GETDATE(), while the header uses the
-                ' client-built strFecha.
+                ' client's clock.
                 sql = "INSERT INTO INVENTARIODETALLE(CODPRODUCTO, CODINVENTARIO, CANTIDAD, COSTOPP, FECGRA) VALUES (" _
                 & "@CODPRODUCTO, " & Cod_Maximo & ", @CANTIDAD, @COSTO" _
                 & ", GETDATE())"
@@ -238,12 +239,13 @@ Partial Public Class Inventario_Cierre
             sql = "UPDATE Inventario SET CODMONEDA = " & codigo_moneda & ", CODUSUARIO = " & codigo_usuario _
                     & ", CODSUCURSAL = " & codigo_sucursal & ", ESTADO = @ESTADO" _
                     & ", CODCOMPROBANTE = " & codigo_comprobante & ", NUMInventario = @NUMINVENTARIO" _
-                    & ", FECHAInventario = '" & fecha_Inventario & "', TIPOInventario = @TIPOINVENTARIO" _
+                    & ", FECHAInventario = @FECHAINVENTARIO, TIPOInventario = @TIPOINVENTARIO" _
                     & ", " _
                     & "COTIZACION1 = @COTIZACION1, COTIZACION2 = @COTIZACION2, FECGRA = '" & strFecha & "' WHERE CODInventario = " & cod_Inventario & ""
             cmd.CommandText = sql
             cmd.Parameters.AddWithValue("@ESTADO", estado)
             cmd.Parameters.AddWithValue("@NUMINVENTARIO", If(numero_Inventario, ""))
+            cmd.Parameters.AddWithValue("@FECHAINVENTARIO", fecha_Inventario)
             cmd.Parameters.AddWithValue("@TIPOINVENTARIO", tipoInventario)
             cmd.Parameters.AddWithValue("@COTIZACION1", If(Reemplazar(cotizacion1, ",", "."), ""))
             cmd.Parameters.AddWithValue("@COTIZACION2", If(Reemplazar(cotizacion2, ",", "."), ""))
@@ -333,8 +335,8 @@ Partial Public Class Inventario_Cierre
 
     End Function
     ''' <summary>
-    ''' Returns an open reader on the class connection. The reader is not created with
-    ''' CommandBehavior.CloseConnection, so closing it leaves that connection open.
+    ''' Returns an open reader on the class connection. The reader is created with
+    ''' CommandBehavior.CloseConnection, so closing it also closes that connection.
     ''' </summary>
     Public Function drDetalle(ByVal codigo_Inventario As Long) As SqlClient.SqlDataReader
 
@@ -356,7 +358,7 @@ Partial Public Class Inventario_Cierre
 
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
         End Try
