@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports System.Globalization
 Imports BD
 
 Partial Public Class Inventario_Cierre
@@ -9,7 +10,13 @@ Partial Public Class Inventario_Cierre
         cnn = ser.Abrir
         'Variable para controlar la transacción
         Dim cmd As SqlCommand = cnn.CreateCommand
-        Dim miTrans As SqlTransaction = cnn.BeginTransaction(IsolationLevel.Snapshot, "CierreInventario")
+        Dim miTrans As SqlTransaction = Nothing
+        Try
+            miTrans = cnn.BeginTransaction(IsolationLevel.Snapshot, "CierreInventario")
+        Catch
+            ser.Cerrar(cnn)
+            Throw
+        End Try
         cmd.Connection = cnn
         cmd.Transaction = miTrans
         cmd.Parameters.AddWithValue("@FECHA", If(fecha, ""))
@@ -37,7 +44,7 @@ Partial Public Class Inventario_Cierre
             sql = ""
             Dim resultado As Integer
             Dim cant, cantactual As String, MandaVenc As String, FechaVcto As String, Lote As String
-            Dim NumAjuste As Long, cantidadAcumulada As Long
+            Dim NumAjuste As Long, cantidadAcumulada As Decimal
             Dim reg21 As DataTable
             Dim n1, n2 As Integer, n3 As Long, Cant_Enc1_Fin As String, cant_enc As String
             sql = "SELECT MAX(ID.CODPRODUCTO) AS CODPRODUCTO, SUM(ID.CANTIDAD) AS CANTIDADENCONTRADA, ISNULL(MAX(PS.CANTIDAD), 0) AS STOCKACTUAL, CASE ISNULL(MAX(P.COSTOPP), 0) WHEN 0 THEN MAX(P.ULTIMOCOSTO) ELSE MAX(P.COSTOPP) END  AS COSTOPPALCIERRE, ISNULL(ID.LOTE,'')" _
@@ -62,7 +69,7 @@ Partial Public Class Inventario_Cierre
                 Dim adp As New SqlDataAdapter(sql, cnn1)
                 adp.Fill(reg21)
                 Dim numeroItem As Integer = 0
-                Dim Orden As String = CStr(0), CantOPFinal As Long = 0, CostoOPFinal As Long = 0
+                Dim Orden As String = CStr(0), CantOPFinal As Decimal = 0, CostoOPFinal As Decimal = 0
                 codDiferencia = max.MaximoMas1("CODDIFERENCIA", "INVENTARIODIFERENCIA", cnn1)
                 For n1 = 0 To reg21.Rows.Count - 1
                     MandaVenc = sentFuncion.ExecuteScalar("SELECT MANEJAVENC FROM PRODUCTOS WHERE CODPRODUCTO = " & reg21.Rows(n1).Item("CODPRODUCTO"))
@@ -82,10 +89,10 @@ Partial Public Class Inventario_Cierre
                         End If
                         If reg21.Rows(n1).Item("CODPRODUCTO") = Orden Then
                             CantOPFinal = CantOPFinal + reg21.Rows(n1).Item("CANTIDADENCONTRADA")
-                            CostoOPFinal = CInt(sentFuncion.ExecuteScalar("SELECT ISNULL(SUM(CANTIDAD),0) FROM PRODUCTOSUCURSALVENCIMIENTO WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = " & reg21.Rows(n1).Item("CODPRODUCTO") & " "))
+                            CostoOPFinal = CDec(sentFuncion.ExecuteScalar("SELECT ISNULL(SUM(CANTIDAD),0) FROM PRODUCTOSUCURSALVENCIMIENTO WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = " & reg21.Rows(n1).Item("CODPRODUCTO") & " "))
                         Else
                             If codDiferencia = 0 Then codDiferencia = 1
-                            sql = "INSERT INTO INVENTARIODIFERENCIA(CODDIFERENCIA, CODSUCURSAL, CODPRODUCTO, FECHACIERRE, CANTIDADENCONTRADA, STOCKACTUAL, COSTOPPALCIERRE, TIPOINVENTARIO, CODUSUARIO, CODEMPRESA, FECGRA, FECHAVCTO, LOTE) VALUES(" & codDiferencia & ", " & codigo_sucursal & ", " & Orden & ", @FECHA, " & CantOPFinal & ", " & CostoOPFinal & ", " & CostoOP & ", 0, " & codigo_usuario & ", " & codigo_empresa & ", GETDATE(), '" & reg21.Rows(n1).Item("FECHAVCTO") & "', '" & reg21.Rows(n1).Item("LOTE") & "')"
+                            sql = "INSERT INTO INVENTARIODIFERENCIA(CODDIFERENCIA, CODSUCURSAL, CODPRODUCTO, FECHACIERRE, CANTIDADENCONTRADA, STOCKACTUAL, COSTOPPALCIERRE, TIPOINVENTARIO, CODUSUARIO, CODEMPRESA, FECGRA, FECHAVCTO, LOTE) VALUES(" & codDiferencia & ", " & codigo_sucursal & ", " & Orden & ", @FECHA, " & CantOPFinal.ToString(CultureInfo.InvariantCulture) & ", " & CostoOPFinal.ToString(CultureInfo.InvariantCulture) & ", " & CostoOP & ", 0, " & codigo_usuario & ", " & codigo_empresa & ", GETDATE(), '" & reg21.Rows(n1 - 1).Item("FECHAVCTO") & "', '" & reg21.Rows(n1 - 1).Item("LOTE") & "')"
                             cmd.CommandText = sql
                             cmd.ExecuteNonQuery()
                             codDiferencia = codDiferencia + 1
@@ -104,7 +111,7 @@ Partial Public Class Inventario_Cierre
                             CostoOPFinal = sentFuncion.ExecuteScalar("SELECT ISNULL(SUM(CANTIDAD),0) FROM PRODUCTOSUCURSAL WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = " & reg21.Rows(n1).Item("CODPRODUCTO") & " ")
                         Else
                             If codDiferencia = 0 Then codDiferencia = 1
-                            sql = "INSERT INTO INVENTARIODIFERENCIA(CODDIFERENCIA, CODSUCURSAL, CODPRODUCTO, FECHACIERRE, CANTIDADENCONTRADA, STOCKACTUAL, COSTOPPALCIERRE, TIPOINVENTARIO, CODUSUARIO, CODEMPRESA, FECGRA) VALUES(" & codDiferencia & ", " & codigo_sucursal & ", " & Orden & ", @FECHA, " & CantOPFinal & ", " & CostoOPFinal & ", " & CostoOP & ", 0, " & codigo_usuario & ", " & codigo_empresa & ", GETDATE())"
+                            sql = "INSERT INTO INVENTARIODIFERENCIA(CODDIFERENCIA, CODSUCURSAL, CODPRODUCTO, FECHACIERRE, CANTIDADENCONTRADA, STOCKACTUAL, COSTOPPALCIERRE, TIPOINVENTARIO, CODUSUARIO, CODEMPRESA, FECGRA) VALUES(" & codDiferencia & ", " & codigo_sucursal & ", " & Orden & ", @FECHA, " & CantOPFinal.ToString(CultureInfo.InvariantCulture) & ", " & CostoOPFinal.ToString(CultureInfo.InvariantCulture) & ", " & CostoOP & ", 0, " & codigo_usuario & ", " & codigo_empresa & ", GETDATE())"
                             cmd.CommandText = sql
                             cmd.ExecuteNonQuery()
                             codDiferencia = codDiferencia + 1
@@ -147,14 +154,16 @@ Partial Public Class Inventario_Cierre
                     End If
 
                 Next n1
-                If MandaVenc = 1 Then
-                    'este insert adentro y afuera del For es para mo perder el ultimo registro
-                    sql = "INSERT INTO INVENTARIODIFERENCIA(CODDIFERENCIA, CODSUCURSAL, CODPRODUCTO, FECHACIERRE, CANTIDADENCONTRADA, STOCKACTUAL, COSTOPPALCIERRE, TIPOINVENTARIO, CODUSUARIO, CODEMPRESA, FECGRA, FECHAVCTO, LOTE) VALUES(" & codDiferencia & ", " & codigo_sucursal & ", " & Orden & ", @FECHA, " & CantOPFinal & ", " & CostoOPFinal & ", " & CostoOP & ", 0, " & codigo_usuario & ", " & codigo_empresa & ", GETDATE(), '" & FechaVcto & "', '" & Lote & "')"
-                Else
-                    sql = "INSERT INTO INVENTARIODIFERENCIA(CODDIFERENCIA, CODSUCURSAL, CODPRODUCTO, FECHACIERRE, CANTIDADENCONTRADA, STOCKACTUAL, COSTOPPALCIERRE, TIPOINVENTARIO, CODUSUARIO, CODEMPRESA, FECGRA) VALUES(" & codDiferencia & ", " & codigo_sucursal & ", " & Orden & ", @FECHA, " & cant & ", " & cantactual & ", " & CostoOP & ", 0, " & codigo_usuario & ", " & codigo_empresa & ", GETDATE())"
+                If reg21.Rows.Count > 0 Then
+                    If MandaVenc = 1 Then
+                        'este insert adentro y afuera del For es para mo perder el ultimo registro
+                        sql = "INSERT INTO INVENTARIODIFERENCIA(CODDIFERENCIA, CODSUCURSAL, CODPRODUCTO, FECHACIERRE, CANTIDADENCONTRADA, STOCKACTUAL, COSTOPPALCIERRE, TIPOINVENTARIO, CODUSUARIO, CODEMPRESA, FECGRA, FECHAVCTO, LOTE) VALUES(" & codDiferencia & ", " & codigo_sucursal & ", " & Orden & ", @FECHA, " & CantOPFinal.ToString(CultureInfo.InvariantCulture) & ", " & CostoOPFinal.ToString(CultureInfo.InvariantCulture) & ", " & CostoOP & ", 0, " & codigo_usuario & ", " & codigo_empresa & ", GETDATE(), '" & FechaVcto & "', '" & Lote & "')"
+                    Else
+                        sql = "INSERT INTO INVENTARIODIFERENCIA(CODDIFERENCIA, CODSUCURSAL, CODPRODUCTO, FECHACIERRE, CANTIDADENCONTRADA, STOCKACTUAL, COSTOPPALCIERRE, TIPOINVENTARIO, CODUSUARIO, CODEMPRESA, FECGRA) VALUES(" & codDiferencia & ", " & codigo_sucursal & ", " & Orden & ", @FECHA, " & cant & ", " & cantactual & ", " & CostoOP & ", 0, " & codigo_usuario & ", " & codigo_empresa & ", GETDATE())"
+                    End If
+                    cmd.CommandText = sql
+                    cmd.ExecuteNonQuery()
                 End If
-                cmd.CommandText = sql
-                cmd.ExecuteNonQuery()
 
                 'GENERAR AJUSTES
                 numeroItem = 0
@@ -214,7 +223,7 @@ Partial Public Class Inventario_Cierre
                                         & "VALUES (@CODAJUSTE, " & codmoneda & ", " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @CODCOMPROBANTE, @numero, @FECHA, @MAS, 1, @COTIZACION1, @COTIZACION2, 0, '" & strFecha & "') " & vbCrLf
                                         NumAju2 = NumAju2 & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @IPMAQUINA AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @CODCOMPROBANTE " & vbCrLf
                                         NumAju2 = NumAju2 & "INSERT INTO AJUSTEDETALLE(CODPRODUCTO, CODAJUSTE, CANTIDADAJUSTE, COSTOPROMEDIO, COSTOULTIMO, FECHAVCTO, LOTE, LINEANUMERO) " _
-                                        & "VALUES (" & reg21.Rows(n1).Item("CODPRODUCTO") & ", @CODAJUSTE, " & TotCantidadContada - Cant_Enc1_Fin & ", " & CostoOP & ", " & CostoOP & ", '" & reg21.Rows(n1).Item("FECHAVCTO") & "', '" & reg21.Rows(n1).Item("LOTE") & "', " & numeroItem & ") "
+                                        & "VALUES (" & reg21.Rows(n1).Item("CODPRODUCTO") & ", @CODAJUSTE, " & (TotCantidadContada - CDec(reg24.Rows(n2).Item("CANTIDAD"))).ToString(CultureInfo.InvariantCulture) & ", " & CostoOP & ", " & CostoOP & ", '" & reg21.Rows(n1).Item("FECHAVCTO") & "', '" & reg21.Rows(n1).Item("LOTE") & "', " & numeroItem & ") "
                                         NumAju2 = NumAju2 & "UPDATE AJUSTE SET TOTALCOSTOAJUSTE = TOTALCOSTOAJUSTE + " & CostoDiferenciaCierre & " WHERE CODAJUSTE = @CODAJUSTE " & vbCrLf
                                     End If
                                     If reg24.Rows(n2).Item("CANTIDAD") > TotCantidadContada Then
@@ -245,8 +254,8 @@ Partial Public Class Inventario_Cierre
 
                                     'UPDATE PSV
                                     sql = ""
-                                    sql = "UPDATE PRODUCTOSUCURSALVENCIMIENTO SET STOCKINICIAL = CANTIDAD WHERE CODPRODUCTO = " & reg24.Rows(n2).Item("CODPRODUCTO") & " AND CODSUCURSAL = " & codigo_sucursal & " AND FECHAVCTO = '" & reg24.Rows(n2).Item("FECHAVCTO") & "' AND LOTE = '" & reg24.Rows(n2).Item("LOTE") & "' " & vbCrLf
-                                    sql = sql & "UPDATE PRODUCTOSUCURSALVENCIMIENTO SET CANTIDAD = 0 WHERE CODPRODUCTO = " & reg24.Rows(n2).Item("CODPRODUCTO") & " AND CODSUCURSAL = " & codigo_sucursal & " AND FECHAVCTO = '" & reg24.Rows(n2).Item("FECHAVCTO") & "' AND LOTE = '" & reg24.Rows(n2).Item("LOTE") & "' "
+                                    sql = "UPDATE PRODUCTOSUCURSALVENCIMIENTO SET STOCKINICIAL = CANTIDAD WHERE CODPRODUCTO = " & reg24.Rows(n2).Item("CODPRODUCTO") & " AND CODSUCURSAL = " & codigo_sucursal & " AND FECHAVCTO = '" & reg24.Rows(n2).Item("FECHAVCTO") & "' AND LOTE = '" & reg24.Rows(n2).Item("LOTE").ToString().Replace("'", "''") & "' " & vbCrLf
+                                    sql = sql & "UPDATE PRODUCTOSUCURSALVENCIMIENTO SET CANTIDAD = 0 WHERE CODPRODUCTO = " & reg24.Rows(n2).Item("CODPRODUCTO") & " AND CODSUCURSAL = " & codigo_sucursal & " AND FECHAVCTO = '" & reg24.Rows(n2).Item("FECHAVCTO") & "' AND LOTE = '" & reg24.Rows(n2).Item("LOTE").ToString().Replace("'", "''") & "' "
                                     cmd.CommandText = sql
                                     cmd.ExecuteNonQuery()
 
@@ -318,6 +327,7 @@ Partial Public Class Inventario_Cierre
                         End If 'If MandaVenc = 1 Then
 
                     Catch ex As Exception
+                        Throw
                     End Try
                     Orden = reg21.Rows(n1).Item("CODPRODUCTO")
                 Next n1
@@ -358,7 +368,8 @@ Partial Public Class Inventario_Cierre
                     Dim masR10 As String
                     reg24 = New DataTable("DETALLEPSV")
                     masR10 = "SELECT CODPRODUCTO, CANTIDAD, FECHAVCTO, LOTE FROM PRODUCTOSUCURSALVENCIMIENTO WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = " & reg21.Rows(n1).Item("CODPRODUCTO") & " AND CANTIDAD <> 0 "
-                    Dim ad24 As New SqlDataAdapter(masR10, cnn1)
+                    cmd.CommandText = masR10
+                    Dim ad24 As New SqlDataAdapter(cmd)
                     ad24.Fill(reg24)
                     For n2 = 0 To reg24.Rows.Count() - 1
 
@@ -457,6 +468,7 @@ Partial Public Class Inventario_Cierre
                             cmd.CommandText = sql
                             cmd.ExecuteNonQuery()
                         Else
+                            cantidadAcumulada = reg21.Rows(n3).Item("CANTIDADENCONTRADA")
                             'Select para ver si existe
                             sql = ""
                             sql = "select isnull(codproducto,0) as existe from productosucursalVENCIMIENTO where codsucursal = " & codigo_sucursal & " and codproducto = " & reg21.Rows(n3).Item("Codproducto") & " AND FECHAVCTO = '" & reg21.Rows(n3).Item("FECHAVCTO") & "' AND LOTE = '" & reg21.Rows(n3).Item("LOTE") & "' "
@@ -506,10 +518,10 @@ Partial Public Class Inventario_Cierre
 
                             If resultado = 0 Then
                                 sql = ""
-                                sql = "INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) VALUES (" & reg21.Rows(n3).Item("Codproducto") & ", " & codigo_sucursal & ", " & cantidadAcumulada & ", 0, @FECHA, '" & strFecha & "')"
+                                sql = "INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) VALUES (" & reg21.Rows(n3).Item("Codproducto") & ", " & codigo_sucursal & ", " & cantidadAcumulada.ToString(CultureInfo.InvariantCulture) & ", 0, @FECHA, '" & strFecha & "')"
                             Else
                                 sql = ""
-                                sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = " & cantidadAcumulada & ", ULTIMOINVENTARIO = @FECHA, FECGRA = GETDATE() WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = " & reg21.Rows(n3).Item("Codproducto") & " "
+                                sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = " & cantidadAcumulada.ToString(CultureInfo.InvariantCulture) & ", ULTIMOINVENTARIO = @FECHA, FECGRA = GETDATE() WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = " & reg21.Rows(n3).Item("Codproducto") & " "
                             End If
                             cmd.CommandText = sql
                             cmd.ExecuteNonQuery()
@@ -567,6 +579,7 @@ Partial Public Class Inventario_Cierre
                     dr.Close()
                 End Try
 
+                If MandaVenc = 1 Then cant_enc = cantidadAcumulada.ToString(CultureInfo.InvariantCulture)
                 If resultado = 0 Then
                     sql = ""
                     sql = "INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) VALUES (" & Orden & ", " & codigo_sucursal & ", " & cant_enc & ", 0, @FECHA, '" & strFecha & "')"
@@ -578,7 +591,7 @@ Partial Public Class Inventario_Cierre
                 cmd.ExecuteNonQuery()
 
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 ser1.Cerrar(cnn1)
             End Try
@@ -590,6 +603,7 @@ Partial Public Class Inventario_Cierre
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
             End While
+            drCabecera.Close()
             miTrans.Commit()
             Return 0
         Catch ex As Exception
