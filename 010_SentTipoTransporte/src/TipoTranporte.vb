@@ -203,7 +203,7 @@ Public Class TipoTranporte
 
         sql = ""
         sql = "SELECT CODTRANSPORTE FROM TIPOTRANSPORTE WHERE CODEMPRESA = " & codigo & ""
-        ' Any error is discarded, and the table comes back as filled so far, usually empty.
+        ' Any error is passed on to the caller; the connection is closed either way.
         Try
             With cmd
                 .Connection = sqlc
@@ -212,6 +212,7 @@ Public Class TipoTranporte
                 da.Fill(dtCodigo)
             End With
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -236,6 +237,7 @@ Public Class TipoTranporte
                 da.Fill(dtDescripcion)
             End With
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
