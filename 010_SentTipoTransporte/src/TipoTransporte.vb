@@ -33,7 +33,12 @@ Public Class TipoTransporte
         cnn = ser.Abrir
 
         ' The local max hides the field of the same name, so the helper is reached through Me.max.
-        max = Me.max.MaximoMas1("CODTRANSPORTE", "TIPOTRANSPORTE", cnn)
+        Try
+            max = Me.max.MaximoMas1("CODTRANSPORTE", "TIPOTRANSPORTE", cnn)
+        Catch
+            ser.Cerrar(cnn)
+            Throw
+        End Try
         ' A zero result is turned into 1, so the first code stored is never 0.
         If max = 0 Then
             max = 1
@@ -131,8 +136,11 @@ Public Class TipoTransporte
         da = New SqlDataAdapter("SELECT CODTRANSPORTE FROM TIPOTRANSPORTE WHERE CODEMPRESA = " & cod_empresa & "" & "", cnn)
 
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
         Return ds
     End Function
