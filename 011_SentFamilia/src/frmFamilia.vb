@@ -31,10 +31,10 @@ Public Class frmFamilia
         cmdTrans.Connection = cnn
         cmdTrans.Transaction = myTrans
 
-        ' The new key is one more than the current maximum, e.g. 41 gives 42, and is read before
+        ' The new key is one more than the current maximum, e.g. 41 gives 42, and is read inside
         ' the transaction's Try block.
-        Dim CodFamilia As Long = sentFuncion.Maximo("codfamilia", "familia") + 1
         Try
+            Dim CodFamilia As Long = sentFuncion.Maximo("codfamilia", "familia") + 1
             sql = ""
             sql = "INSERT INTO Familia(CodFamilia, CodUsuario, Codempresa, Numfamilia, FecGra, desfamilia) VALUES (" + CStr(CodFamilia) + ", " + CStr(CODUSUARIO) + ", '" + CStr(CODEMPRESA) + "', @NumFamilia, GETDATE(), @DesFamilia)"
 
@@ -152,8 +152,11 @@ Public Class frmFamilia
         da = New SqlDataAdapter(sql, cnn)
 
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
         Return ds
     End Function
@@ -172,8 +175,11 @@ Public Class frmFamilia
         da = New SqlDataAdapter(sql, cnn)
 
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
         Return ds
     End Function
