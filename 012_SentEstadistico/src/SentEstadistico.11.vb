@@ -96,9 +96,9 @@ Partial Public Class SentEstadistico
     Public Function DsRecorrerStockActual(ByVal codigo_producto As Long) As DataTable
         ser.Abrir(sqlc)
 
-        ' Rows.Clear keeps the columns. DsRecorrerVencimiento and DsRecorrerVcto8meses fill this
-        ' same table, so after a mix of calls Fill adds their columns next to the pivot columns
-        ' already there. All three methods return this one shared object.
+        ' Rows.Clear keeps the columns. DsRecorrerVcto8meses fills this same table, so after a
+        ' mix of calls Fill adds its columns next to the pivot columns already there. Both
+        ' methods return this one shared object.
         dtStock.Rows.Clear()
         sql = ""
 
@@ -208,9 +208,9 @@ Partial Public Class SentEstadistico
     Public Function DsRecorrerSaldo(ByVal codigo_producto As Long, ByVal cod_estadistico As Long) As DataTable
         ser.Abrir(sqlc)
 
-        ' dtVenta is the object DsRecorrerVenta returns, so this empties any sales table a caller
-        ' still holds. Both queries give the same columns, so the schema stays the same.
-        dtVenta.Rows.Clear()
+        ' This fills its own table, so a sales table from DsRecorrerVenta that a caller still
+        ' holds is left as it is.
+        Dim dtSaldo As New DataTable
         sql = ""
 
         ' SALDO is rounded to whole units by decimal(10, 0), so 3.6 becomes 4, and a null saldo
@@ -249,20 +249,20 @@ Partial Public Class SentEstadistico
             cmd.CommandText = sql
             cmd.Connection = sqlc
             da = New SqlDataAdapter(cmd)
-            da.Fill(dtVenta)
+            da.Fill(dtSaldo)
 
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
-        Return dtVenta
+        Return dtSaldo
     End Function
 
     Public Function DsRecorrerVencimiento(ByVal codigo_producto As Long) As DataTable
         ser.Abrir(sqlc)
 
-        dtStock.Rows.Clear()
+        Dim dtVencimiento As New DataTable
 
         sql = ""
 
@@ -272,20 +272,20 @@ Partial Public Class SentEstadistico
         sql = "SELECT PS.CODPRODUCTO,(RTRIM(S.NUMSUCURSAL) + ' - ' + RTRIM(S.DESSUCURSAL)) AS SUCURSAL, PS.CANTIDAD, CONVERT(VARCHAR,FECHAVCTO,103) AS FECHAVCTO " & vbCrLf & _
             "from PRODUCTOSUCURSALVENCIMIENTO PS " & vbCrLf & _
             "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PS.CODSUCURSAL " & vbCrLf & _
-            "WHERE PS.CODPRODUCTO = " & codigo_producto & " AND CANTIDAD > 0 AND FECHAVCTO < = CONVERT(VARCHAR,DATEADD(year,1,GETDATE()),103) order by FECHAVCTO desc "
+            "WHERE PS.CODPRODUCTO = " & codigo_producto & " AND CANTIDAD > 0 AND FECHAVCTO < = CONVERT(VARCHAR,DATEADD(year,1,GETDATE()),103) order by PS.FECHAVCTO desc "
 
         Try
             cmd.CommandText = sql
             cmd.Connection = sqlc
             da = New SqlDataAdapter(cmd)
-            da.Fill(dtStock)
+            da.Fill(dtVencimiento)
 
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
-        Return dtStock
+        Return dtVencimiento
 
     End Function
 
@@ -301,7 +301,7 @@ Partial Public Class SentEstadistico
         sql = "SELECT PS.CODPRODUCTO,(RTRIM(S.NUMSUCURSAL) + ' - ' + RTRIM(S.DESSUCURSAL)) AS SUCURSAL, PS.CANTIDAD, CONVERT(VARCHAR,FECHAVCTO,103) AS FECHAVCTO " & vbCrLf & _
             "from PRODUCTOSUCURSALVENCIMIENTO PS " & vbCrLf & _
             "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PS.CODSUCURSAL " & vbCrLf & _
-            "WHERE PS.CODPRODUCTO = " & codigo_producto & " AND CANTIDAD > 0 AND FECHAVCTO < = CONVERT(VARCHAR,DATEADD(day,240,GETDATE()),103)  order by FECHAVCTO desc "
+            "WHERE PS.CODPRODUCTO = " & codigo_producto & " AND CANTIDAD > 0 AND FECHAVCTO < = CONVERT(VARCHAR,DATEADD(day,240,GETDATE()),103)  order by PS.FECHAVCTO desc "
 
         Try
             cmd.CommandText = sql
