@@ -19,7 +19,8 @@ Partial Public Class SentEstadistico
         Dim NumeroTransferencia As String
         Dim FechaVencimiento As String
         ser.Abrir(sqlc)
-        myTrans = sqlc.BeginTransaction(IsolationLevel.ReadUncommitted, "InsertarTransferencias")
+        Try
+        myTrans = sqlc.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarTransferencias")
         cmd.Connection = sqlc
         cmd.Transaction = myTrans
 
@@ -42,10 +43,9 @@ Partial Public Class SentEstadistico
         Dim Lote As String
         Dim Mes As Integer
         Dim numOrdenProducto As Integer
-        Try
             sql = ""
             sql = "DECLARE @EXISTE INTEGER, @CONDICION INTEGER, @NUMEROCOMPROBANTE INTEGER, @NUMORDEN INTEGER, " _
-            & "@CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODTRANSFERENCIA), 0) + 1 FROM TRANFERENCIA) " _
+            & "@CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODTRANSFERENCIA), 0) + 1 FROM TRANFERENCIA WITH (UPDLOCK, HOLDLOCK)) " _
             & "SET @CONDICION = 10 SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & CodEmpresa _
             & " AND D.CODSUCURSAL = " & SucursalOrigen & " AND D.IP = '" & Replace(ip, "'", "''") & "' AND D.CODCOMPROBANTE = " & TipoComprobante _
             & ") WHILE @CONDICION = 10 " _
@@ -116,7 +116,7 @@ Partial Public Class SentEstadistico
                 If vencimientoproducto = 0 Then
                     FechaTime = ""
                     sql = ""
-                    sql = "DECLARE @CODPRODUCTO NUMERIC(18) DECLARE @CODSUCURSAL NUMERIC(18) DECLARE @FECHA VARCHAR(10) DECLARE @FECHA2 VARCHAR(10) DECLARE @CANTIDAD NUMERIC(18,5) DECLARE @SUCURSALDESTINO NUMERIC(18) INSERT INTO TRANSFERENCIASDETALLE(CODTRANSFERENCIA,CODPRODUCTO,CANTIDADTRANFERENCIA,COSTOPROMEDIO,COSTOULTIMO, LINEANUMERO) VALUES (" & CodTransferencia & "," & detalles.Rows(i).Item("Codproducto") & ", " & cantidad & ", @COSTOPROMEDIO, @COSTOULTIMO, " & i & ") "
+                    sql = "DECLARE @CODPRODUCTO NUMERIC(18) DECLARE @CODSUCURSAL NUMERIC(18) DECLARE @FECHA VARCHAR(10) DECLARE @FECHA2 VARCHAR(10) DECLARE @CANTIDAD NUMERIC(18,5) DECLARE @SUCURSALDESTINO NUMERIC(18) INSERT INTO TRANSFERENCIASDETALLE(CODTRANSFERENCIA,CODPRODUCTO,CANTIDADTRANFERENCIA,COSTOPROMEDIO,COSTOULTIMO, LINEANUMERO) VALUES (" & CodTransferencia & "," & detalles.Rows(i).Item("Codproducto") & ", CAST(@CANTIDADTEXTO AS NUMERIC(18,5)), @COSTOPROMEDIO, @COSTOULTIMO, " & i & ") "
                 Else
                     FechaTime = detalles.Rows(i).Item("vencimiento")
                     Dim fech As Date = FechaTime
@@ -128,7 +128,7 @@ Partial Public Class SentEstadistico
                     sql = ""
                     sql = "DECLARE @CODPRODUCTO NUMERIC(18) DECLARE @CODSUCURSAL NUMERIC(18) DECLARE @FECHA VARCHAR(10) DECLARE @FECHA2 VARCHAR(10) DECLARE @CANTIDAD NUMERIC(18,5) DECLARE @SUCURSALDESTINO NUMERIC(18) " _
                         & "INSERT INTO TRANSFERENCIASDETALLE(CODTRANSFERENCIA,CODPRODUCTO,CANTIDADTRANFERENCIA,COSTOPROMEDIO,COSTOULTIMO, LINEANUMERO, FECHAVCTO, LOTE) " _
-                        & "VALUES (" & CodTransferencia & "," & detalles.Rows(i).Item("Codproducto") & ", " & cantidad & ", @COSTOPROMEDIO, @COSTOULTIMO, " & i & ", '" & FechaVencimiento & "', @LOTE) "
+                        & "VALUES (" & CodTransferencia & "," & detalles.Rows(i).Item("Codproducto") & ", CAST(@CANTIDADTEXTO AS NUMERIC(18,5)), @COSTOPROMEDIO, @COSTOULTIMO, " & i & ", '" & FechaVencimiento & "', @LOTE) "
                 End If
 
 
