@@ -20,7 +20,7 @@ Partial Public Class SentEstadistico
         fechagra = Now()
         Try
             sql = ""
-            sql = "SELECT AD.CODTRANSFERENCIA AS CODTRANSFERENCIA, AD.CODPRODUCTO AS CODPRODUCTO, AD.CANTIDADTRANFERENCIA AS CANTIDAD, A.CODSUCURSAL AS SUCURSALORIGEN, A.SUCURSALDESTINO AS SUCURSALDESTINO FROM TRANSFERENCIASDETALLE AD, TRANFERENCIA A WHERE AD.CODTRANSFERENCIA = " & cod_transferencia & " AND AD.CODTRANSFERENCIA = A.CODTRANSFERENCIA"
+            sql = "SELECT AD.CODTRANSFERENCIA AS CODTRANSFERENCIA, AD.CODPRODUCTO AS CODPRODUCTO, AD.CANTIDADTRANFERENCIA AS CANTIDAD, A.CODSUCURSAL AS SUCURSALORIGEN, A.SUCURSALDESTINO AS SUCURSALDESTINO, AD.lote AS lote, AD.fechavcto AS vencimiento FROM TRANSFERENCIASDETALLE AD, TRANFERENCIA A WHERE AD.CODTRANSFERENCIA = " & cod_transferencia & " AND AD.CODTRANSFERENCIA = A.CODTRANSFERENCIA"
             cmd.CommandText = sql
             da = New SqlDataAdapter(cmd)
             da.Fill(tablasetecto)
@@ -34,7 +34,7 @@ Partial Public Class SentEstadistico
                 sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + " & cantidadbd & " WHERE CODSUCURSAL = " & tablasetecto.Rows(i).Item("SUCURSALORIGEN") & " AND CODPRODUCTO = " & tablasetecto.Rows(i).Item("CODPRODUCTO") & " " & vbCrLf
                 sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - " & cantidadbd & " WHERE CODSUCURSAL = " & tablasetecto.Rows(i).Item("SUCURSALDESTINO") & " AND CODPRODUCTO = " & tablasetecto.Rows(i).Item("CODPRODUCTO") & " " & vbCrLf
                 sql = sql & " UPDATE PRODUCTOSUCURSALvencimiento SET CANTIDAD = CANTIDAD + " & cantidadbd & " WHERE CODSUCURSAL = " & tablasetecto.Rows(i).Item("SUCURSALORIGEN") & " AND CODPRODUCTO = " & tablasetecto.Rows(i).Item("CODPRODUCTO") & " and lote = @LOTEANT" & i & " and fechavcto = @VENCANT" & i & " " & vbCrLf
-                sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - " & cantidadbd & " WHERE CODSUCURSAL = " & tablasetecto.Rows(i).Item("SUCURSALDESTINO") & " AND CODPRODUCTO = " & tablasetecto.Rows(i).Item("CODPRODUCTO") & " and lote = @LOTEANT" & i & " and fechavcto = @VENCANT" & i & " " & vbCrLf
+                sql = sql & " UPDATE PRODUCTOSUCURSALvencimiento SET CANTIDAD = CANTIDAD - " & cantidadbd & " WHERE CODSUCURSAL = " & tablasetecto.Rows(i).Item("SUCURSALDESTINO") & " AND CODPRODUCTO = " & tablasetecto.Rows(i).Item("CODPRODUCTO") & " and lote = @LOTEANT" & i & " and fechavcto = @VENCANT" & i & " " & vbCrLf
                 cmd.Parameters.Add(New SqlParameter("@LOTEANT" & i, tablasetecto.Rows(i).Item("lote") & ""))
                 cmd.Parameters.Add(New SqlParameter("@VENCANT" & i, tablasetecto.Rows(i).Item("vencimiento") & ""))
             Next
@@ -44,6 +44,9 @@ Partial Public Class SentEstadistico
 
             For i As Integer = 0 To detalles.Rows.Count() - 1
                 cantidad = detalles.Rows(i).Item("Cantidad")
+                cantidadbd = detalles.Rows(i).Item("Cantidad")
+                cantidadbd = cantidadbd.Replace(".", "")
+                cantidadbd = cantidadbd.Replace(",", ".")
                 costo = detalles.Rows(i).Item("CostoUltimo")
                 costo = costo.Replace(".", "")
                 costo = costo.Replace(",", ".")
@@ -58,7 +61,7 @@ Partial Public Class SentEstadistico
                 Dim mesint As Integer
                 Dim anoint As Integer
                 Dim cantdiasint As Integer
-                Dim venc As String
+                Dim venc As String = ""
                 Dim manejavenc As Long = funcion.Validar_Tabla("MANEJAVENC", "PRODUCTOS", "codproducto", _
                                             detalles.Rows(i).Item("Codproducto"), codigo_empresa & " AND PRODUCTOACTIVO = 1")
                 If manejavenc = 1 Then
@@ -67,9 +70,9 @@ Partial Public Class SentEstadistico
                     anoint = vencimiento.Year
                     cantdiasint = DateTime.DaysInMonth(anoint, mesint)
                     venc = cantdiasint & "/" & mesint & "/" & anoint
-                    sql = sql & " INSERT INTO TRANSFERENCIASDETALLE(CODTRANSFERENCIA,CODPRODUCTO,CANTIDADTRANFERENCIA,COSTOPROMEDIO,COSTOULTIMO,LINEANUMERO, lote, fechavcto) VALUES (" & cod_transferencia & "," & detalles.Rows(i).Item("Codproducto") & ", " & cantidad & ", @COSTOPROMEDIO" & i & ", @COSTOULTIMO" & i & "," & i & ", @LOTE" & i & ", '" & venc & "' ) " & vbCrLf
+                    sql = sql & " INSERT INTO TRANSFERENCIASDETALLE(CODTRANSFERENCIA,CODPRODUCTO,CANTIDADTRANFERENCIA,COSTOPROMEDIO,COSTOULTIMO,LINEANUMERO, lote, fechavcto) VALUES (" & cod_transferencia & "," & detalles.Rows(i).Item("Codproducto") & ", " & cantidadbd & ", @COSTOPROMEDIO" & i & ", @COSTOULTIMO" & i & "," & i & ", @LOTE" & i & ", '" & venc & "' ) " & vbCrLf
                 Else
-                    sql = sql & " INSERT INTO TRANSFERENCIASDETALLE(CODTRANSFERENCIA,CODPRODUCTO,CANTIDADTRANFERENCIA,COSTOPROMEDIO,COSTOULTIMO,LINEANUMERO) VALUES (" & cod_transferencia & "," & detalles.Rows(i).Item("Codproducto") & ", " & cantidad & ", @COSTOPROMEDIO" & i & ", @COSTOULTIMO" & i & "," & i & ") " & vbCrLf
+                    sql = sql & " INSERT INTO TRANSFERENCIASDETALLE(CODTRANSFERENCIA,CODPRODUCTO,CANTIDADTRANFERENCIA,COSTOPROMEDIO,COSTOULTIMO,LINEANUMERO) VALUES (" & cod_transferencia & "," & detalles.Rows(i).Item("Codproducto") & ", " & cantidadbd & ", @COSTOPROMEDIO" & i & ", @COSTOULTIMO" & i & "," & i & ") " & vbCrLf
                 End If
 
 
@@ -90,10 +93,12 @@ Partial Public Class SentEstadistico
                 Else
                     sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - " & cantidadbd & " WHERE CODSUCURSAL = " & sucursalorigen & " AND CODPRODUCTO = " & detalles.Rows(i).Item("CodProducto") & " " & vbCrLf
                 End If
-                If controlvenc = 0 Then
-                    sql = sql & " INSERT INTO PRODUCTOSUCURSALvencimiento(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA, vencimiento, lote) VALUES (" & detalles.Rows(i).Item("CodProducto") & ", " & sucursalorigen & ",-" & cantidadbd & ", 0, " & " @FECHATRANSFERENCIA,'" & fechagra & "', '" & venc & "', @LOTE" & i & " ) " & vbCrLf
-                Else
-                    sql = sql & " UPDATE PRODUCTOSUCURSALvencimiento SET CANTIDAD = CANTIDAD - " & cantidadbd & "  WHERE CODSUCURSAL = " & sucursalorigen & " AND CODPRODUCTO = " & detalles.Rows(i).Item("CodProducto") & " and vencimiento = '" & venc & "' AND LOTE = @LOTE" & i & " " & vbCrLf
+                If venc <> "" Then
+                    If controlvenc = 0 Then
+                        sql = sql & " INSERT INTO PRODUCTOSUCURSALvencimiento(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA, vencimiento, lote) VALUES (" & detalles.Rows(i).Item("CodProducto") & ", " & sucursalorigen & ",-" & cantidadbd & ", 0, " & " @FECHATRANSFERENCIA,'" & fechagra & "', '" & venc & "', @LOTE" & i & " ) " & vbCrLf
+                    Else
+                        sql = sql & " UPDATE PRODUCTOSUCURSALvencimiento SET CANTIDAD = CANTIDAD - " & cantidadbd & "  WHERE CODSUCURSAL = " & sucursalorigen & " AND CODPRODUCTO = " & detalles.Rows(i).Item("CodProducto") & " and vencimiento = '" & venc & "' AND LOTE = @LOTE" & i & " " & vbCrLf
+                    End If
                 End If
                 control = 0
                 control = funcion.Validar_Tabla("CODPRODUCTO", "PRODUCTOSUCURSAL", "CODSUCURSAL", sucursaldestino _
@@ -107,10 +112,12 @@ Partial Public Class SentEstadistico
                 Else
                     sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + " & cantidadbd & " WHERE CODSUCURSAL = " & sucursaldestino & " AND CODPRODUCTO = " & detalles.Rows(i).Item("CodProducto") & " " & vbCrLf
                 End If
-                If controlvenc = 0 Then
-                    sql = sql & " INSERT INTO PRODUCTOSUCURSALvencimiento(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA, vencimiento, lote) VALUES (" & detalles.Rows(i).Item("CodProducto") & ", " & sucursaldestino & "," & cantidadbd & ", 0,  @FECHATRANSFERENCIA,'" & fechagra & "', '" & venc & "', @LOTE" & i & " ) " & vbCrLf
-                Else
-                    sql = sql & " UPDATE PRODUCTOSUCURSALvencimiento SET CANTIDAD = CANTIDAD + " & cantidadbd & "  WHERE CODSUCURSAL = " & sucursaldestino & " AND CODPRODUCTO = " & detalles.Rows(i).Item("CodProducto") & " and vencimiento = '" & venc & "' AND LOTE = @LOTE" & i & " " & vbCrLf
+                If venc <> "" Then
+                    If controlvenc = 0 Then
+                        sql = sql & " INSERT INTO PRODUCTOSUCURSALvencimiento(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA, vencimiento, lote) VALUES (" & detalles.Rows(i).Item("CodProducto") & ", " & sucursaldestino & "," & cantidadbd & ", 0,  @FECHATRANSFERENCIA,'" & fechagra & "', '" & venc & "', @LOTE" & i & " ) " & vbCrLf
+                    Else
+                        sql = sql & " UPDATE PRODUCTOSUCURSALvencimiento SET CANTIDAD = CANTIDAD + " & cantidadbd & "  WHERE CODSUCURSAL = " & sucursaldestino & " AND CODPRODUCTO = " & detalles.Rows(i).Item("CodProducto") & " and vencimiento = '" & venc & "' AND LOTE = @LOTE" & i & " " & vbCrLf
+                    End If
                 End If
 
             Next
