@@ -15,7 +15,7 @@ Partial Public Class SentEstadistico
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCodigo)
         Catch ex As Exception
-
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -103,7 +103,7 @@ Partial Public Class SentEstadistico
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
-
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -133,7 +133,7 @@ Partial Public Class SentEstadistico
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDetalle)
         Catch ex As Exception
-
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -180,7 +180,7 @@ Partial Public Class SentEstadistico
                 Return 0
             End If
         Catch ex As Exception
-            Return 0
+            Throw
         Finally
             dr.Close()
             ser.Cerrar(sqlc)
@@ -291,7 +291,7 @@ Partial Public Class SentEstadistico
                         "LEFT OUTER JOIN LABORATORIO L ON L.CODLABORATORIO = PR.CODLABORATORIO " & vbCrLf &
                         "LEFT OUTER JOIN PROVEEDOR P ON P.CODPROVEEDOR = PR.CODPROVEEDOR " & vbCrLf &
                         "/*LEFT OUTER JOIN PRODUCTOSUCURSALVENCIMIENTO PSV ON PSV.CODPRODUCTO = PR.CODPRODUCTO AND PSV.CODSUCURSAL = PS.CODSUCURSAL*/ " & vbCrLf &
-                        "WHERE P.CODEMPRESA = 1 AND PR.ESTADISTICO = 1 AND PS.CODSUCURSAL IN (1,2,3,4,5,6,7,8,9,10,13,19,20,31,32)" & _Cond & " " & vbCrLf &
+                        "WHERE (P.CODEMPRESA = 1 OR P.CODPROVEEDOR IS NULL) AND PR.ESTADISTICO = 1 AND PS.CODSUCURSAL IN (1,2,3,4,5,6,7,8,9,10,13,19,20,31,32)" & _Cond & " " & vbCrLf &
                         "GROUP BY PR.CODPRODUCTO, PR.CODIGOBARRA, PR.DESPRODUCTO, PS.CODSUCURSAL, PS.CANTIDAD, PR.MANEJAVENC)  " & vbCrLf &
                         "SELECT CODPRODUCTO,max(rtrim(codigobarra)) as CODIGOBARRA, max(rtrim(desproducto)) as DESPRODUCTO, CODSUCURSAL,max(cantidad) as CANTIDAD, " & vbCrLf &
                         " max(existencia) as EXISTENCIA, max(manejavenc) as MANEJAVENC FROM TEM " & vbCrLf &
