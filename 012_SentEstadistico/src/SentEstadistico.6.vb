@@ -24,7 +24,7 @@ Partial Public Class SentEstadistico
                     "@CODIGO AS NUMERIC(18) " & vbCrLf & _
                     "SET @CODIGO = (SELECT ISNULL(MAX(CODESTADISTICO), 0) + 1 FROM ESTADISTICO) " & vbCrLf & _
                     "SET @CONDICION = 10 " & vbCrLf & _
-                    "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " & vbCrLf & _
+                    "SET @NUMORDEN = (SELECT ISNULL(MAX(D.ULTIMO)+1,1) AS ULTIMO FROM DETPC D " & vbCrLf & _
                     "WHERE D.CODEMPRESA = @CODEMPRESA " & vbCrLf & _
                     "AND D.CODSUCURSAL = 13 " & " /* @CODSUCURSAL */ " & vbCrLf & _
                     "AND D.IP = @IP " & vbCrLf & _
@@ -117,7 +117,7 @@ Partial Public Class SentEstadistico
         cmd.Connection = sqlc
         cmd.Transaction = myTrans
         Try
-            Dim num_comprobante As String
+            Dim num_comprobante As String = codestadistico
             cmd.Parameters.Clear()
             cmd.Parameters.AddWithValue("@CODESTADISTICO", If(codestadistico, ""))
             sql = ""
