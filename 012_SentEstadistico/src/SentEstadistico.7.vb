@@ -9,7 +9,7 @@ Partial Public Class SentEstadistico
                                          ByVal hastafecha As String, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal numcaja As String, ByVal sucursal As String, ByVal ipmaquina As String, _
                                          ByVal tipocomprobante As String, ByVal numcomprobante As String, ByVal fechaconfirmacion As String, ByVal numcajadestino As String) As Boolean
 
-        Dim numero As String
+        Dim numero As String = numcomprobante
         Dim cantreg As Integer
         Dim ser As New BD.ABD
         cnn = ser.Abrir
@@ -43,8 +43,9 @@ Partial Public Class SentEstadistico
                     "DECLARE @FECHA VARCHAR(10) " & _
                     "DECLARE @CANTIDAD NUMERIC(18,5) " & _
                     "INSERT INTO TRANSFERENCIACHEQUEDETALLE(CODTRANSFERENCIA,NUMCHEQUE,CODBANCO,FECHAVCTO,IMPORTE, TABLA,OBS,CODMONEDA,CODCOBRADOR,LIBRADOR ) " & _
-                    "VALUES (@CODCONFIRMACION, @NUMCHEQUE, @CODBANCO, @VENCIMIENTO, " & fecha & ", @TIPO, @OBSERVACION,  @CODMONEDA, @CODCOBRADOR, @LIBRADOR ) "
+                    "VALUES (@CODCONFIRMACION, @NUMCHEQUE, @CODBANCO, @VENCIMIENTO, @IMPORTE, @TIPO, @OBSERVACION,  @CODMONEDA, @CODCOBRADOR, @LIBRADOR ) "
                     cmd.Parameters.Add(New SqlParameter("@CODCONFIRMACION", codconfirmacion))
+                    cmd.Parameters.Add(New SqlParameter("@IMPORTE", CStr(detalle.Rows(i)("IMPORTE")).Replace(".", "").Replace(",", ".")))
                     cmd.Parameters.Add(New SqlParameter("@NUMCHEQUE", detalle.Rows(i)("NUMCHEQUE").ToString()))
                     cmd.Parameters.Add(New SqlParameter("@CODBANCO", detalle.Rows(i)("CODBANCO")))
                     cmd.Parameters.Add(New SqlParameter("@VENCIMIENTO", detalle.Rows(i)("VENCIMIENTO").ToString()))
@@ -171,6 +172,7 @@ Partial Public Class SentEstadistico
     Public Function DsRecorrerDescripcionConfirmacion(ByVal codigo_de_busqueda As Long, ByVal cod_empresa As Long, ByVal tipoproveedor As String) As DataSet
         cnn = New SqlConnection
         cnn = ser.Abrir
+        Try
         sql = ""
         ' The String is converted to a number for this test. A non-numeric value raises a cast
         ' error.
@@ -198,7 +200,9 @@ Partial Public Class SentEstadistico
         da.SelectCommand.Parameters.Add(New SqlParameter("@TIPOPROVEEDOR", tipoproveedor))
         ds = New DataSet
         da.Fill(ds)
-        ser.Cerrar(cnn)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 #End Region
@@ -216,6 +220,8 @@ Partial Public Class SentEstadistico
         Dim cantreg As Long
         Try
             cmd = New SqlCommand
+            myTrans = cnn.BeginTransaction()
+            cmd.Transaction = myTrans
             cmd.Parameters.Add(New SqlParameter("@NUMCAJA", numcaja))
             cmd.Parameters.Add(New SqlParameter("@CODEMPRESA", codEmpresa))
             ' Uses the same indexed-parameter batch as the second pass above, with the same
@@ -251,6 +257,7 @@ Partial Public Class SentEstadistico
             ' A new command drops the per-row parameters of the batch before the next statement
             ' runs.
             cmd = New SqlCommand(sql, cnn)
+            cmd.Transaction = myTrans
             cmd.Parameters.Add(New SqlParameter("@CODCONFIRMACION", codconfirmacion))
             cmd.ExecuteNonQuery()
 
@@ -258,6 +265,7 @@ Partial Public Class SentEstadistico
             sql = "DELETE FROM CONFIRMARCHEQUE WHERE CODCONFIRMACION = @CODCONFIRMACION"
 
             cmd = New SqlCommand(sql, cnn)
+            cmd.Transaction = myTrans
             cmd.Parameters.Add(New SqlParameter("@CODCONFIRMACION", codconfirmacion))
             cmd.ExecuteNonQuery()
 
@@ -265,8 +273,13 @@ Partial Public Class SentEstadistico
             cmd.Parameters.Clear()
             Call auditoria.InsertarMovimiento("Eliminar Confirmarcion Cheques", "", "Confirmacion = " & numero & " ", "" & numero & "", "", "", "", fechaconfirmacion, _
                                     Now.ToShortDateString, "", "", cantreg, 0, 0, 1, codusuario, codEmpresa, cmd)
+            myTrans.Commit()
 
         Catch ex As Exception
+            Try
+                myTrans.Rollback()
+            Catch ex1 As Exception
+            End Try
             Return False
         Finally
             ser.Cerrar(cnn)
