@@ -41,13 +41,13 @@ Partial Public Class SentEstadistico
             "@NUMEROCOMPROBANTE NUMERIC(18), " & vbCrLf & _
             "@NUMORDEN NUMERIC(18), " & vbCrLf & _
             "@CODIGO AS NUMERIC(18) " & vbCrLf & _
-            "SET @CODIGO = (SELECT ISNULL(MAX(CODCONFIRMACION), 0) + 1 FROM CONFIRMARCHEQUE) " & vbCrLf & _
+            "SET @CODIGO = (SELECT ISNULL(MAX(CODCONFIRMACION), 0) + 1 FROM CONFIRMARCHEQUE WITH (UPDLOCK, HOLDLOCK)) " & vbCrLf & _
             "SET @CONDICION = 10 " & vbCrLf & _
-            "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " & vbCrLf & _
+            "SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " & vbCrLf & _
             "WHERE D.CODEMPRESA = @pEmpresa " & vbCrLf & _
             "AND D.CODSUCURSAL = @pSucursal " & vbCrLf & _
             "AND D.IP = @pIp " & vbCrLf & _
-            "AND D.CODCOMPROBANTE = @pComprobante) " & vbCrLf & _
+            "AND D.CODCOMPROBANTE = @pComprobante), 1) " & vbCrLf & _
             "WHILE @CONDICION = 10 " & vbCrLf & _
             "	BEGIN " & vbCrLf & _
             "		SELECT @EXISTE=ISNULL(MAX(CODCONFIRMACION),0) FROM CONFIRMARCHEQUE " & vbCrLf & _
