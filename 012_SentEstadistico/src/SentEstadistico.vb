@@ -50,9 +50,9 @@ Partial Public Class SentEstadistico
                 "@NUMORDEN INTEGER, @CODIGO AS NUMERIC(18) " & _
             "SET @CODIGO = (SELECT ISNULL(MAX(CODTRANSFERENCIA), 0) + 1 FROM TRANFERENCIA) " & _
             "SET @CONDICION = 10 " & _
-            "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " & _
+            "SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " & _
                 "WHERE D.CODEMPRESA = " & CodEmpresa & " AND D.CODSUCURSAL = " & SucursalOrigen & _
-                " AND D.IP = @IP AND D.CODCOMPROBANTE = " & TipoComprobante & ") " & _
+                " AND D.IP = @IP AND D.CODCOMPROBANTE = " & TipoComprobante & "), 1) " & _
             "WHILE @CONDICION = 10 " & _
             "	BEGIN " & _
             "		SELECT @EXISTE=ISNULL(MAX(CODTRANSFERENCIA),0) FROM TRANFERENCIA " & _
@@ -139,7 +139,7 @@ Partial Public Class SentEstadistico
                     "DECLARE @FECHA2 VARCHAR(10) " & _
                     "DECLARE @CANTIDAD NUMERIC(18,5) " & _
                     "INSERT INTO TRANSFERENCIASDETALLE(CODTRANSFERENCIA,CODPRODUCTO,CANTIDADTRANFERENCIA,COSTOPROMEDIO,COSTOULTIMO, LINEANUMERO) " & _
-                    "VALUES (" & cod & ", @PRODUCTO, " & cantidad & ", @COSTOPROMEDIO" & _
+                    "VALUES (" & cod & ", @PRODUCTO, @VALOR, @COSTOPROMEDIO" & _
                         ", @COSTOULTIMO, " & i & ") "
 
                 Else
@@ -164,7 +164,7 @@ Partial Public Class SentEstadistico
                     "DECLARE @FECHA2 VARCHAR(10) " & _
                     "DECLARE @CANTIDAD NUMERIC(18,5) " & _
                     "INSERT INTO TRANSFERENCIASDETALLE(CODTRANSFERENCIA,CODPRODUCTO,CANTIDADTRANFERENCIA,COSTOPROMEDIO,COSTOULTIMO, LINEANUMERO, FECHAVCTO, LOTE) " & _
-                    "VALUES (" & cod & ", @PRODUCTO, " & cantidad & ", @COSTOPROMEDIO" & _
+                    "VALUES (" & cod & ", @PRODUCTO, @VALOR, @COSTOPROMEDIO" & _
                         ", @COSTOULTIMO, " & i & ", " & "'" & fechaVencimiento & "', " & "@LOTE) "
                 End If
 
@@ -214,7 +214,7 @@ Partial Public Class SentEstadistico
                 If existencia = 1 Then
                     lote = funcion.Descripcion_Tabla("lote", "PRODUCTOSUCURSALVENCIMIENTO", _
                             "codsucursal = " & SucursalDestino & " and codproducto = " & _
-                            detalles.Rows(i).Item("Codproducto") & "and fechavcto = " & vto & " --  ", "", CodEmpresa)
+                            detalles.Rows(i).Item("Codproducto") & " and fechavcto = '" & vto & "' --  ", "", CodEmpresa)
 
                     sql = _
                     "DECLARE @CODPRODUCTO NUMERIC(18) " & _
