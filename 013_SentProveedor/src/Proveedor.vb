@@ -38,7 +38,7 @@ Public Class Proveedor
         ' Now is turned to text and parsed with es-PY, then turned back to text by implicit
         ' conversion in the current culture. It goes into FECGRA as a quoted literal, so the
         ' server must accept that date format.
-        b = DateTime.Parse(Now, formato)
+        b = DateTime.Parse(Now.ToString(formato), formato)
         strFecha = b
 
         ' The "NULL" marker becomes DBNull in ValorONulo, so account 0 stores no plan account.
@@ -215,7 +215,7 @@ Public Class Proveedor
 
         cnn = New SqlConnection()
         cnn = ser.Abrir
-        b = DateTime.Parse(Now, formato)
+        b = DateTime.Parse(Now.ToString(formato), formato)
         strFecha = b
 
         ' Same account and identification markers as in Insertar, so both methods store NULL for
@@ -303,8 +303,11 @@ Public Class Proveedor
         ' Rows come ordered by CODPROVEEDOR so callers can step through them in sequence.
         da = New SqlDataAdapter("SELECT CODPROVEEDOR FROM PROVEEDOR WHERE CODEMPRESA = " & cod_empresa & " ORDER BY CODPROVEEDOR", cnn)
         ds = New DataSet
-        da.Fill(ds)
-        cnn.Close()
+        Try
+            da.Fill(ds)
+        Finally
+            cnn.Close()
+        End Try
         Return ds
     End Function
 
@@ -344,8 +347,11 @@ Public Class Proveedor
                                 " LEFT OUTER JOIN TIPOIDENTIFICACION TID ON p.CODIDENTIFICACION = TID.CODIDENTIFICACION " & vbCrLf & _
                                 ", ZONA Z WHERE P.CODPROVEEDOR = " & codigo_de_busqueda & " AND P.CODEMPRESA = " & cod_empresa & " AND P.CODZONA = Z.CODZONA", cnn)
         ds = New DataSet
-        da.Fill(ds)
-        cnn.Close()
+        Try
+            da.Fill(ds)
+        Finally
+            cnn.Close()
+        End Try
         Return ds
     End Function
 
@@ -356,8 +362,11 @@ Public Class Proveedor
         ' No company filter, so codes from every company are returned.
         da = New SqlDataAdapter("SELECT CODPROVEEDOR FROM PROVEEDOR", cnn)
         Dim ds As New DataSet
-        da.Fill(ds)
-        cnn.Close()
+        Try
+            da.Fill(ds)
+        Finally
+            cnn.Close()
+        End Try
         Return ds
     End Function
 
@@ -411,7 +420,7 @@ Public Class Proveedor
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
 
             ser.Cerrar(cnn)
         End Try
@@ -434,7 +443,7 @@ Public Class Proveedor
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(cnn)
         End Try
         Return email
