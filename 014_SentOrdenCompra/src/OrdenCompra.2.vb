@@ -48,7 +48,7 @@ Public Class OrdenCompra
             ' stores 44 back in ULTIMO. @EXISTE is 0 only when no order uses the number, because
             ' codes start at 1.
             sql = "DECLARE @EXISTE INTEGER, @CONDICION INTEGER, @NUMEROCOMPROBANTE INTEGER, @NUMORDEN INTEGER, @CODIGO AS NUMERIC(18) " _
-                & "SET @CODIGO = (SELECT ISNULL(MAX(CODORDENCOMPRA), 0) + 1 FROM ORDENCOMPRA) " _
+                & "SET @CODIGO = (SELECT ISNULL(MAX(CODORDENCOMPRA), 0) + 1 FROM ORDENCOMPRA WITH (UPDLOCK, HOLDLOCK)) " _
                 & "SET  @CONDICION = 10 " _
                 & "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codEmpresa & " AND D.CODSUCURSAL = " & codSucursalPertenece & " AND D.IP = @IP AND D.CODCOMPROBANTE = " & codComprobante & ") " _
                 & "WHILE @CONDICION = 10 " _
@@ -137,7 +137,6 @@ Public Class OrdenCompra
                     Return 0
                 End If
             End Try
-            MsgBox("Error" & vbCrLf & ex.Message, MsgBoxStyle.OkOnly)
             Return 0
         Finally
             ser.Cerrar(sqlc)
@@ -241,7 +240,7 @@ Public Class OrdenCompra
             Try
                 myTrans.Rollback("ModificarOrden")
             Catch ex2 As SqlException
-                MsgBox("Error" & vbCrLf & ex.Message, MsgBoxStyle.OkOnly)
+                MsgBox("Error" & vbCrLf & ex2.Message, MsgBoxStyle.OkOnly)
                 If Not myTrans.Connection Is Nothing Then
                     Return False
                 End If
