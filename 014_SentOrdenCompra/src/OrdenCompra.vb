@@ -53,7 +53,7 @@ Public Class OrdenCompra
             ' New key is the highest existing code plus one, so an empty table yields 1 and a
             ' maximum of 41 yields 42. It is computed in the same batch and transaction as the
             ' insert that uses it.
-            sql = sql + " SET @CODIGO = (SELECT ISNULL(MAX(CODORDENCOMPRA), 0) + 1 FROM ORDENCOMPRA) "
+            sql = sql + " SET @CODIGO = (SELECT ISNULL(MAX(CODORDENCOMPRA), 0) + 1 FROM ORDENCOMPRA WITH (UPDLOCK, HOLDLOCK)) "
             '--BUSCANDO EL NUMERO
             sql = sql + " SET  @CONDICION = 10 "
             ' The next number comes from the DETPC counter for this company, the branch the order
@@ -254,6 +254,7 @@ Public Class OrdenCompra
             sql = "UPDATE ORDENCOMPRA SET CODMONEDA = " & CStr(codigo_moneda) & ", " +
                    "CODUSUARIO = " & CStr(codigo_usuario) & ", " +
                     "CODPROVEEDOR = " & CStr(codigo_proveedor) & ", " +
+                    "CODTRANSPORTE = @CODTRANSPORTE, " +
                     "FECHAORDEN = @FECHAORDEN, " +
                     "COTIZACION1 = @COTIZACION1, " +
                     "COTIZACION2 = @COTIZACION2, " +
@@ -266,6 +267,7 @@ Public Class OrdenCompra
             cmd.Parameters.AddWithValue("@COTIZACION1", If(cotizacion1, ""))
             cmd.Parameters.AddWithValue("@COTIZACION2", If(cotizacion2, ""))
             cmd.Parameters.AddWithValue("@PLAZO", If(plazo, ""))
+            cmd.Parameters.AddWithValue("@CODTRANSPORTE", codTransporte)
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
