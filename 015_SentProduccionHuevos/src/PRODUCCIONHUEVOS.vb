@@ -363,7 +363,7 @@ Public Class PRODUCCIONHUEVOS
 
                 cmd.CommandText = sql
                 cmd.Parameters.Clear()
-                cmd.Parameters.AddWithValue("@CANTIDAD", cantidad)
+                cmd.Parameters.AddWithValue("@CANTIDAD", cantidadajusteinsert)
                 cmd.ExecuteNonQuery()
 
                 ultimodia = "01/" & CDate(fechaProduccion).Month & "/" & CDate(fechaProduccion).Year
@@ -413,8 +413,8 @@ Public Class PRODUCCIONHUEVOS
                 cmd.CommandText = sql
                 cmd.Parameters.Clear()
                 cmd.Parameters.AddWithValue("@CODSUCURSALAJUSTE", codSucursalAjuste)
-                cmd.Parameters.AddWithValue("@CANTIDAD", cantidad)
-                cmd.Parameters.AddWithValue("@CANTIDADNEGATIVA", "-" & cantidad)
+                cmd.Parameters.AddWithValue("@CANTIDAD", cantidadajusteinsert)
+                cmd.Parameters.AddWithValue("@CANTIDADNEGATIVA", "-" & cantidadajusteinsert)
                 cmd.ExecuteNonQuery()
                 cmd.Parameters.Clear()
 
@@ -472,11 +472,16 @@ Public Class PRODUCCIONHUEVOS
 
         'ELIMINACION DEL REGISTRO ANTERIOR PARA CREAR UNO NUEVO CON LOS DATOS MODIFICADOS
         Dim codigoSucursal As Long = funcion.Validar_Tabla("CODSUCURSAL", "PRODUCCIONHUEVO", "CODPRODUCCION", codProduccion, codEmpresa)
+        Dim codLote As Long = funcion.Validar_Tabla("CODLOTE", "PRODUCCIONHUEVO", "CODPRODUCCION", codProduccion, codEmpresa)
         ' Modificar deletes and re-creates. Eliminar runs and commits its own transaction before
         ' this one opens, so if the re-insert below fails, the old record stays deleted. Inside
         ' Eliminar, the dtDetalle field is reloaded from the stored outputs. The re-insert uses
         ' the dtDetalle parameter, which hides that field.
-        Eliminar(codProduccion, numProduccion, fechaProduccion, codMoneda, cotizacion1, "", codUsuario, codEmpresa, codigoSucursal, dtOrigenCosto)
+        ' Origin stock is returned from the stored origins. The edited grid is kept in a copy
+        ' for the re-insert.
+        Dim dtOrigenNuevo As DataTable = dtOrigenCosto.Copy()
+        Eliminar(codProduccion, numProduccion, fechaProduccion, codMoneda, cotizacion1, "", codUsuario, codEmpresa, codigoSucursal, DsRecorrerOrigenCosto(codProduccion))
+        dtOrigenCosto = dtOrigenNuevo
 
         ser.Abrir(sqlc)
 
@@ -495,8 +500,8 @@ Public Class PRODUCCIONHUEVOS
             "       SET @CODIGO = " & codProduccion & vbCrLf & _
             "       SET @NUMERO = " & numProduccion & vbCrLf & _
             " INSERT INTO PRODUCCIONHUEVO(CODPRODUCCION, CODUSUARIO, CODEMPRESA, " & vbCrLf & _
-            " CODSUCURSAL, CODMONEDA, NUMPRODUCCION, FECHAPRODUCCION, COTIZACION1, COTIZACION2, FECGRA) " & vbCrLf & _
-            " VALUES(@CODIGO, " & codUsuario & ", " & codEmpresa & ", " & codSucursal & ", " & vbCrLf
+            " CODLOTE, CODSUCURSAL, CODMONEDA, NUMPRODUCCION, FECHAPRODUCCION, COTIZACION1, COTIZACION2, FECGRA) " & vbCrLf & _
+            " VALUES(@CODIGO, " & codUsuario & ", " & codEmpresa & ", " & codLote & ", " & codSucursal & ", " & vbCrLf
             sql = sql & codMoneda & ", @NUMERO, @FECHAPRODUCCION, @COTIZACION1, @COTIZACION2, " & vbCrLf
             sql = sql & " GETDATE()) " & vbCrLf
             sql = sql & " SELECT @CODIGO AS CODIGO "
@@ -527,6 +532,11 @@ Public Class PRODUCCIONHUEVOS
                 Else
                     codTransferencia = dtOrigenCosto.Rows(i)("CODTRANSFERENCIA")
                 End If
+                If dtOrigenCosto.Rows(i)("CODAJUSTE") = "0" Then
+                    codAjuste = "NULL"
+                Else
+                    codAjuste = dtOrigenCosto.Rows(i)("CODAJUSTE")
+                End If
                 cantidad = dtOrigenCosto.Rows(i)("CANTIDAD")
                 cantidad = cantidad.Replace(".", "")
                 cantidad = cantidad.Replace(",", ".")
@@ -543,12 +553,13 @@ Public Class PRODUCCIONHUEVOS
 
                 sql = ""
                 sql = " INSERT INTO PRODUCCIONHUEVOINGRESO(CODPRODUCCION, LINEANUMERO, " & vbCrLf & _
-                " CODCOMPRA, CODTRANSFERENCIA, CODPRODUCTO, CANTIDAD, PESO, COSTO, FECGRA) " & vbCrLf & _
-                " VALUES(" & codProduccion & ", " & i + 1 & ", @CODCOMPRA, @CODTRANSFERENCIA, " & vbCrLf
+                " CODCOMPRA, CODTRANSFERENCIA, CODAJUSTE, CODPRODUCTO, CANTIDAD, PESO, COSTO, FECGRA) " & vbCrLf & _
+                " VALUES(" & codProduccion & ", " & i + 1 & ", @CODCOMPRA, @CODTRANSFERENCIA, @CODAJUSTE, " & vbCrLf
                 sql = sql & "@CODPRODUCTO, @CANTIDAD, @PESO, @COSTO, GETDATE()) " & vbCrLf
                 cmd.Parameters.Clear()
                 cmd.Parameters.AddWithValue("@CODCOMPRA", ValorCodigo(codCompra))
                 cmd.Parameters.AddWithValue("@CODTRANSFERENCIA", ValorCodigo(codTransferencia))
+                cmd.Parameters.AddWithValue("@CODAJUSTE", ValorCodigo(codAjuste))
                 cmd.Parameters.AddWithValue("@CODPRODUCTO", dtOrigenCosto.Rows(i)("CODPRODUCTO"))
                 cmd.Parameters.AddWithValue("@CANTIDAD", cantidad)
                 cmd.Parameters.AddWithValue("@PESO", peso)
@@ -620,7 +631,7 @@ Public Class PRODUCCIONHUEVOS
             'FIN DE REGISTRO DE SALIDAS
 
             cmd.Parameters.Clear()
-            auditoria.InsertarTabla("Producción de Huevos", numProduccion, fechaProduccion, 1, 0, 0, codUsuario, codEmpresa, cmd)
+            auditoria.InsertarTabla("Producción de Huevos", numProduccion, fechaProduccion, 0, 1, 0, codUsuario, codEmpresa, cmd)
             Dim Sucursaldescri As String = funcion.Descripcion_Tabla("LTRIM(RTRIM(NUMSUCURSAL)) + ' ' + LTRIM(RTRIM(DESSUCURSAL))", "SUCURSAL", "CODSUCURSAL", codSucursal, codEmpresa)
             Dim Monedadescri As String = funcion.Descripcion_Tabla("NUMMONEDA", "MONEDA", "CODMONEDA", codMoneda, codEmpresa)
             auditoria.InsertarMovimiento("Producción de Huevos", Sucursaldescri, "Producción nº " & numProduccion & " del " & fechaProduccion, numProduccion, Monedadescri, cotizacion1, cotizacion2, fechaProduccion, Now.ToShortDateString, "Cantidad: " & cantidadProdMod & " ,costo inicial " & CostoProdMod, 0, "", 0, 1, 0, codUsuario, codEmpresa, cmd)
