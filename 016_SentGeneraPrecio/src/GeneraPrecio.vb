@@ -49,6 +49,7 @@ Public Class GeneraPrecio
  SET @LISTAPRECIO = " & codlista & " 
  SET @LISTAPRECIOBASE = " & codlistabase & " 
  SET @PORCENTAJEAUMENTO = @PORCENTAJEPARAM 
+ SET @REDONDEO = @REDONDEOPARAM 
  SET @CODEMPRESA = " & Codigo_Empresa & " 
  SET @CODUSUARIO = " & Codigo_Usuario & " 
  SET @CODSUCURSALLISTA = " & codsucursal & " 
@@ -92,6 +93,7 @@ Public Class GeneraPrecio
             ' The dependent lists get a normalized percentage, but this one is sent as received.
             ' The caller must pass text SQL Server can convert to NUMERIC(18,5), such as "10.5".
             cmd.Parameters.AddWithValue("@PORCENTAJEPARAM", porcentaje)
+            cmd.Parameters.AddWithValue("@REDONDEOPARAM", redondeo)
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
 
@@ -106,7 +108,7 @@ Public Class GeneraPrecio
                 ' with a pending transaction must be enlisted in it.
                 da.Fill(dt1)
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             End Try
             sql = ""
             Dim i, j As Integer
@@ -184,7 +186,7 @@ Public Class GeneraPrecio
                     da = New SqlDataAdapter(cmd)
                     da.Fill(dt2)
                 Catch ex As Exception
-                    MsgBox(ex.ToString)
+                    Throw
                 End Try
                 sql = ""
                 ' Propagation stops at this second level. Lists based on these grandchildren are
@@ -263,9 +265,9 @@ Public Class GeneraPrecio
         Catch ex As Exception
             MsgBox(ex.ToString)
             Try
-                ' If Rollback itself fails with a SqlException, the method still returns False.
+                ' If Rollback itself fails, the method still returns False.
                 myTrans.Rollback("ActualizarPrecio")
-            Catch ex1 As SqlException
+            Catch ex1 As Exception
                 If myTrans.Connection IsNot Nothing Then
                     Return False
                 End If
