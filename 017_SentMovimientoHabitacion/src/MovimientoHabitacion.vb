@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports System.Globalization
 
 ''' <summary>
 ''' All methods share one connection, one command and one transaction field, so an instance runs one
@@ -104,7 +105,7 @@ Public Class MovimientoHabitacion
                 dias = dias.Replace(".", "")
                 dias = dias.Replace(",", ".")
                 ' horas is days times 24 and goes into the SQL text as a literal; 2 days give 48.
-                horas = CDbl(dias) * 24
+                horas = (Double.Parse(dias, CultureInfo.InvariantCulture) * 24).ToString(CultureInfo.InvariantCulture)
 
                 precioventa = detalle.Rows(i).Item("PRECIO")
                 precioventa = precioventa.Replace(".", "")
@@ -157,7 +158,7 @@ Public Class MovimientoHabitacion
             cmd.Parameters.Clear()
             ' The audit gets the command still bound to this transaction. Its flags are 1, 0, 0
             ' here, 0, 1, 0 in the two edit methods and 0, 0, 1 in Eliminar.
-            auditoria.InsertarMovimiento("Movimiento Habitacion", "", funcion.Descripcion_Tabla("LTRIM(RTRIM(NOMBRE)+ ' ' + RTRIM(APELLIDO))", "CLIENTES", "NUMCLIENTE", cliente, codEmpresa), num, funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA", moneda, codEmpresa), cotizacion1, cotizacion2, fecha, fecha, "", total, detalle.Rows.Count, 1, 0, 0, codUsuario, codEmpresa, cmd)
+            auditoria.InsertarMovimiento("Movimiento Habitacion", "", funcion.Descripcion_Tabla("LTRIM(RTRIM(NOMBRE)+ ' ' + RTRIM(APELLIDO))", "CLIENTES", "CODCLIENTE", cliente, codEmpresa), num, funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA", moneda, codEmpresa), cotizacion1, cotizacion2, fecha, fecha, "", total, detalle.Rows.Count, 1, 0, 0, codUsuario, codEmpresa, cmd)
             myTrans.Commit()
             Return True
         Catch ex As Exception
@@ -202,6 +203,13 @@ Public Class MovimientoHabitacion
             cmd.Parameters.AddWithValue("@PCOTIZACION2", cotizacion2)
             cmd.ExecuteNonQuery()
             sql = ""
+            sql = "UPDATE PRODUCTOS SET CODESTADOHABITACION = 1 WHERE CODEMPRESA = @PCODEMPRESA AND CODPRODUCTO IN (SELECT MD.CODPRODUCTO FROM MOVIMIENTOHABITACIONDETALLE MD WHERE MD.CODVENTA IS NULL AND MD.CODMOVIHABITACION = @PCODIGO) " & _
+                  " AND NOT EXISTS (SELECT 1 FROM MOVIMIENTOHABITACIONDETALLE MO WHERE MO.CODVENTA IS NULL AND MO.CODPRODUCTO = PRODUCTOS.CODPRODUCTO AND MO.CODMOVIHABITACION <> @PCODIGO)"
+            cmd.CommandText = sql
+            cmd.Parameters.Clear()
+            cmd.Parameters.AddWithValue("@PCODEMPRESA", codEmpresa)
+            cmd.Parameters.AddWithValue("@PCODIGO", codigo)
+            cmd.ExecuteNonQuery()
             sql = "DELETE FROM MOVIMIENTOHABITACIONDETALLE WHERE CODMOVIHABITACION = " & codigo & ""
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
@@ -212,7 +220,7 @@ Public Class MovimientoHabitacion
                 dias = detalle.Rows(i).Item("DIAS")
                 dias = dias.Replace(".", "")
                 dias = dias.Replace(",", ".")
-                horas = CDbl(dias) * 24
+                horas = (Double.Parse(dias, CultureInfo.InvariantCulture) * 24).ToString(CultureInfo.InvariantCulture)
 
                 precioventa = detalle.Rows(i).Item("PRECIO")
                 precioventa = precioventa.Replace(".", "")
@@ -252,7 +260,7 @@ Public Class MovimientoHabitacion
                 cmd.ExecuteNonQuery()
             Next
             cmd.Parameters.Clear()
-            auditoria.InsertarMovimiento("Movimiento Habitacion", "", funcion.Descripcion_Tabla("LTRIM(RTRIM(NOMBRE)+ ' ' + RTRIM(APELLIDO))", "CLIENTES", "NUMCLIENTE", codcliente, codEmpresa), num, funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA", moneda, codEmpresa), cotizacion1, cotizacion2, fecha, fecha, "", total, detalle.Rows.Count, 0, 1, 0, codUsuario, codEmpresa, cmd)
+            auditoria.InsertarMovimiento("Movimiento Habitacion", "", funcion.Descripcion_Tabla("LTRIM(RTRIM(NOMBRE)+ ' ' + RTRIM(APELLIDO))", "CLIENTES", "CODCLIENTE", codcliente, codEmpresa), num, funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA", moneda, codEmpresa), cotizacion1, cotizacion2, fecha, fecha, "", total, detalle.Rows.Count, 0, 1, 0, codUsuario, codEmpresa, cmd)
             myTrans.Commit()
             Return True
         Catch ex As Exception
@@ -292,6 +300,7 @@ Public Class MovimientoHabitacion
             ' @PCODPRODUCTO0, @PCODPRODUCTO1 and so on. Every room is set to 3 whatever TipoMovi
             ' is. With no rows the command text stays empty, ExecuteNonQuery throws, and the edit
             ' is rolled back and returns False.
+            total = 0
             For i = 0 To (detalle.Rows.Count - 1)
                 sql = sql & " UPDATE PRODUCTOS SET CODESTADOHABITACION = 3 WHERE CODPRODUCTO = @PCODPRODUCTO" & i & " AND CODEMPRESA = " & codEmpresa & " "
                 cmd.Parameters.AddWithValue("@PCODPRODUCTO" & i, detalle.Rows(i).Item("CODIGO"))
@@ -299,7 +308,7 @@ Public Class MovimientoHabitacion
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
-            auditoria.InsertarMovimiento("Movimiento Habitacion", "", funcion.Descripcion_Tabla("LTRIM(RTRIM(NOMBRE)+ ' ' + RTRIM(APELLIDO))", "CLIENTES", "NUMCLIENTE", codcliente, codEmpresa), num, funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA", moneda, codEmpresa), cotizacion1, cotizacion2, fecha, fecha, "", total, detalle.Rows.Count, 0, 1, 0, codUsuario, codEmpresa, cmd)
+            auditoria.InsertarMovimiento("Movimiento Habitacion", "", funcion.Descripcion_Tabla("LTRIM(RTRIM(NOMBRE)+ ' ' + RTRIM(APELLIDO))", "CLIENTES", "CODCLIENTE", codcliente, codEmpresa), num, funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA", moneda, codEmpresa), cotizacion1, cotizacion2, fecha, fecha, "", total, detalle.Rows.Count, 0, 1, 0, codUsuario, codEmpresa, cmd)
             myTrans.Commit()
             Return True
         Catch ex As Exception
@@ -659,7 +668,7 @@ Public Class MovimientoHabitacion
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             cmd.Parameters.Clear()
             ser.Cerrar(sqlc)
         End Try
@@ -745,7 +754,7 @@ Public Class MovimientoHabitacion
         ' fecha also passed as its last argument.
         sql = " DECLARE @CODEMPLEADO AS NUMERIC(18), 
  @FECHAINICIO AS DATETIME, @FECHAFIN DATETIME,
- @HORASLABORALES NUMERIC(18), @DIASLABORALES NUMERIC(18), @CANDECIMALES INTEGER 
+ @HORASLABORALES NUMERIC(18,5), @DIASLABORALES NUMERIC(18,5), @CANDECIMALES INTEGER 
  SET @CODEMPLEADO = " & empleado & " 
  SET @FECHAINICIO = CAST(@PFECHAINICIO AS DATETIME) 
  SET @FECHAFIN = CAST(@PFECHA AS DATETIME) 
@@ -807,6 +816,7 @@ Public Class MovimientoHabitacion
               " WHEN 2 THEN (SELECT ISNULL(SUM(IMPORTE), 0) FROM SALARIO S  WHERE S.CODEMPLEADO = @CODEMPLEADO  AND @FECHAMOV >= FECHAVIGENCIADESDE  AND @FECHAMOV <= ISNULL(FECHAVIGENCIAHASTA, @FECHAMOV))  " & _
               " ELSE 0  END), 0)AS IMPORTE "
         Try
+            cmd.Connection = sqlc
             cmd.CommandText = sql
             cmd.Parameters.Clear()
             cmd.Parameters.AddWithValue("@PFECHA", If(fecha, ""))
@@ -825,6 +835,7 @@ Public Class MovimientoHabitacion
         Finally
             dr.Close()
             cmd.Parameters.Clear()
+            ser.Cerrar(sqlc)
         End Try
     End Function
 
