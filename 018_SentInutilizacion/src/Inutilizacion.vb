@@ -79,10 +79,10 @@ Public Class Inutilizacion
                   "TOTALDESCUENTO, PORCENTAJEDESCUENTO, FECGRA, CODVENDEDOR, ESTADO, TIMBRADO, OBSERVACION)  " + _
                   "VALUES (@CODIGO, " + CStr(codigo_moneda) + ", " + CStr(codigo_usuario) + ", " + CStr(codigo_empresa) + _
                   ", " + CStr(codigo_sucursal) + ", " + CStr(codigo_cliente) + ", " + CStr(codigo_comprobante) + ", @NUMEROCOMPROBANTE" + _
-                  ",'" + CStr(fecha_Devolucion) + "', " + codventas + ", " + cotizacion1 + ", " + cotizacion2 + ", " + _
-                  total_exenta + ", " + total_gravada + ", " + total_iva + ", " + total_Devolucion + ", " + total_descuento + _
-                  ", " + porcendescuento + ",GETDATE(), " + CStr(codvendedor) + ", " + CStr(estado) + ", @TIMBRADO, @OBSERVACION" +
-                  ")UPDATE DETPC SET ULTIMO =  " + numerodevolucion + " WHERE IP = @IP AND CODEMPRESA = " + CStr(codigo_empresa) +
+                  ",'" + CStr(fecha_Devolucion) + "', @CODVENTA, @COTIZACION1, @COTIZACION2, " + _
+                  "@TOTALEXENTA, @TOTALGRAVADA, @TOTALIVA, @TOTALDEVOLUCION, @TOTALDESCUENTO" + _
+                  ", @PORCENDESCUENTO,GETDATE(), " + CStr(codvendedor) + ", " + CStr(estado) + ", @TIMBRADO, @OBSERVACION" +
+                  ")UPDATE DETPC SET ULTIMO = @ULTIMO WHERE IP = @IP AND CODEMPRESA = " + CStr(codigo_empresa) +
                   " AND CODSUCURSAL = " + CStr(codigo_sucursal) + " AND CODCOMPROBANTE = " + CStr(codigo_comprobante) +
                   " SELECT @CODIGO AS CODIGO "
             cmd.CommandText = sql
@@ -91,6 +91,16 @@ Public Class Inutilizacion
             cmd.Parameters.AddWithValue("@NUMDEVOLUCION", If(numero_Devolucion, ""))
             cmd.Parameters.AddWithValue("@TIMBRADO", ValorSql(timbrado))
             cmd.Parameters.AddWithValue("@OBSERVACION", If(observacion, ""))
+            cmd.Parameters.AddWithValue("@CODVENTA", ValorSql(codventas))
+            cmd.Parameters.AddWithValue("@COTIZACION1", ValorSql(cotizacion1))
+            cmd.Parameters.AddWithValue("@COTIZACION2", ValorSql(cotizacion2))
+            cmd.Parameters.AddWithValue("@TOTALEXENTA", ValorSql(total_exenta))
+            cmd.Parameters.AddWithValue("@TOTALGRAVADA", ValorSql(total_gravada))
+            cmd.Parameters.AddWithValue("@TOTALIVA", ValorSql(total_iva))
+            cmd.Parameters.AddWithValue("@TOTALDEVOLUCION", ValorSql(total_Devolucion))
+            cmd.Parameters.AddWithValue("@TOTALDESCUENTO", ValorSql(total_descuento))
+            cmd.Parameters.AddWithValue("@PORCENDESCUENTO", ValorSql(porcendescuento))
+            cmd.Parameters.AddWithValue("@ULTIMO", ValorSql(numerodevolucion))
             dr = cmd.ExecuteReader
             If dr.HasRows = True Then
                 dr.Read()
@@ -236,6 +246,7 @@ Public Class Inutilizacion
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtCodigo)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -329,6 +340,7 @@ Public Class Inutilizacion
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtProducto)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -443,6 +455,8 @@ Public Class Inutilizacion
             MsgBox(ex.ToString)
             Return 0
         Finally
+            If dr IsNot Nothing Then dr.Close()
+            ser.Cerrar(sqlc)
         End Try
         Return 0
     End Function
@@ -489,6 +503,7 @@ Public Class Inutilizacion
                         cmd.CommandText = sql
                         cmd.ExecuteNonQuery()
                     End While
+                    drpagare.Close()
                 End If
                 sql = ""
                 sql = "DELETE FROM NOTACREDITO WHERE CODCOBRANZA = " & CStr(CodCobranza) & " " & vbCrLf
@@ -563,6 +578,7 @@ Public Class Inutilizacion
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             sqlc.Close()
             ser.Cerrar(sqlc)
@@ -723,6 +739,7 @@ Public Class Inutilizacion
             sqlc.Close()
             cmd.Dispose()
         End Try
+        If dt.Rows.Count = 0 Then Return Nothing
         Return dt.Rows(0)
     End Function
 #End Region
