@@ -36,6 +36,7 @@ Public Class Necesarios
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
+            conn.Close()
         End Try
         ' No matching row, or a failed query after its message box, both give "0".
         Descripcion_Tabla = CStr(0)
@@ -96,7 +97,7 @@ Public Class Necesarios
         ' when no match exists.
         sql = "DECLARE @EMPRE NUMERIC(9), @CODVENTA  NUMERIC(18), @CODCOBRANZA NUMERIC(18) SET @EMPRE = " & CodEmpresa & " SET @CODVENTA = " & codventa & " SET @CODCOBRANZA = " & CodCobranza & " SELECT 'D' as DEBITO, FC.CODVENTA, FC.IMPORTECUOTA, FC.SALDOCUOTA, V.CODMONEDA, V.COTIZACION1, V.COTIZACION2, V.CODCLIENTE, V.FECHAVENTA, FC.FECHAVCTO, CONVERT(DATETIME, FC.FECHAVCTO, 103) AS FECHA, FC.CODNUMEROCUOTA, V.NUMVENTA, V.CODCOMPROBANTE,CONVERT(VARCHAR(10),V.FECHAVENTA,103) AS FECHAEMISION, CONVERT(VARCHAR(10),FC.FECHAVCTO,103) AS FECHAVENCIMIENTO, ISNULL(FC.SALDOCUOTA*V.COTIZACION1,0) AS SALDOMONEDAPRINCIPAL, ISNULL(RTRIM(CAST((SELECT RTRIM(M.NUMMONEDA) AS NUMMONEDA FROM MONEDA M WHERE V.CODMONEDA = M.CODMONEDA AND M.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMMONEDA, ISNULL(RTRIM(CAST((SELECT RTRIM(M.DESMONEDA) AS DESMONEDA FROM MONEDA M WHERE V.CODMONEDA = M.CODMONEDA AND M.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESMONEDA, ISNULL(RTRIM(CAST((SELECT RTRIM(T.NUMTIPOCOMPRO) AS NUMTIPOCOMPRO FROM TIPOCOMPROBANTE T WHERE V.CODCOMPROBANTE = T.CODCOMPROBANTE AND T.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMTIPOCOMPRO, ISNULL(RTRIM(CAST((SELECT RTRIM(T.DESCOMPROBANTE) AS DESCOMPROBANTE FROM TIPOCOMPROBANTE T WHERE V.CODCOMPROBANTE = T.CODCOMPROBANTE AND T.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESCOMPROBANTE FROM FACTURACOBRAR FC, VENTAS V, FACTURAAFECTADA FA WHERE FC.CODVENTA = V.CODVENTA AND       FA.CODVENTA = V.CODVENTA AND       FA.CODNUMEROCUOTA = FC.CODNUMEROCUOTA AND       FA.CODCOBRANZA = @CODCOBRANZA AND       FC.CODVENTA = @CODVENTA AND       V.CODEMPRESA = @EMPRE ORDER BY FECHA"
         Dim cmd = New SqlClient.SqlCommand(sql, conn)
-        Dim dr As SqlClient.SqlDataReader = cmd.ExecuteReader
+        Dim dr As SqlClient.SqlDataReader = cmd.ExecuteReader(System.Data.CommandBehavior.CloseConnection)
         ' The reader is returned still open on its own connection, and the caller owns it from
         ' here.
         Return dr
@@ -129,6 +130,7 @@ Public Class Necesarios
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
+            aux.Cerrar(conn)
         End Try
         Maximo = 0
         Return Maximo
@@ -162,6 +164,7 @@ Public Class Necesarios
                 aux.Cerrar(conn)
             End Try
         Finally
+            aux.Cerrar(conn)
         End Try
         Return Validar_Tabla
     End Function
