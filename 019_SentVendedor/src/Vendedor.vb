@@ -30,6 +30,7 @@ Public Class Vendedor
         cnn = New SqlConnection
         cnn = ser.Abrir()
 
+        Try
         ' The codVendedor argument is always overwritten with the next key from the table; a
         ' result of 0 becomes 1.
         codVendedor = max.MaximoMas1("CODVENDEDOR", "VENDEDOR", cnn)
@@ -57,7 +58,6 @@ Public Class Vendedor
         strFecha = CStr(b)
 
 
-        Try
             sql = ""
             sql = "INSERT INTO VENDEDOR" & _
                   "(CODVENDEDOR, CODUSUARIO, CODEMPRESA, NUMVENDEDOR, DESVENDEDOR," & _
@@ -164,8 +164,11 @@ Public Class Vendedor
 
         da = New SqlDataAdapter("SELECT CODVENDEDOR FROM VENDEDOR WHERE CODEMPRESA = " & cod_empresa & "" & "", cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
@@ -181,8 +184,11 @@ Public Class Vendedor
         da = New SqlDataAdapter
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 #End Region
