@@ -49,7 +49,7 @@ Public Class GenerarComision
             ' The new CODCOMI is MAX + 1 over the whole table, not per company. An empty table
             ' gives 1, and a max of 41 gives 42. The batch ends by selecting the key so it can be
             ' read back.
-            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODCOMI), 0) + 1 FROM COMISION) " & vbCrLf & _
+            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODCOMI), 0) + 1 FROM COMISION WITH (UPDLOCK, HOLDLOCK)) " & vbCrLf & _
             "INSERT INTO COMISION(CODCOMI, NUMCOMI, CODVENDEDOR, " & vbCrLf & _
             "FECHADESDE, FECHAHASTA, TOTALCONTADO, TOTALCREDITO, TOTALDEVOLUCION,PORCENCOMI,IMPORTECOMISION," & vbCrLf & _
             "CODCOMISION, CODUSUARIO, FECHAGENERACION, CODEMPRESA, CODMONEDA," & vbCrLf & _
@@ -283,7 +283,7 @@ Public Class GenerarComision
         sql = ""
         ' MODALIDADPAGO 0 is summed as cash and 1 as credit. Returns from DEVOLUCION come back as
         ' TOTALDESCUENTO. The outer TOTALDIA covers every ESTADO = 0 sale of the salesperson with
-        ' no date filter. TOTALGENERAL compares month and year separately, so whole months count:
+        ' no date filter. TOTALGENERAL compares year and month together, so whole months count:
         ' 10th to 20th of March includes all of March.
         sql = " SELECT " & vbCrLf & _
         "(SELECT ISNULL(SUM((TOTALEXENTA + TOTALGRAVADA + TOTALIVA) - TOTALDESCUENTO ),0) AS TOTALDIA  " & vbCrLf & _
@@ -301,8 +301,8 @@ Public Class GenerarComision
         "ISNULL((SELECT SUM((TOTALEXENTA + TOTALGRAVADA + TOTALIVA) - TOTALDESCUENTO ) TOTALMES" & vbCrLf & _
         "FROM Ventas" & vbCrLf & _
         "WHERE ESTADO = 0" & vbCrLf & _
-        "AND MONTH(FECHAVENTA) BETWEEN MONTH(@FECHADESDE) AND MONTH(@FECHAHASTA)" & vbCrLf & _
-        "AND YEAR(FECHAVENTA) BETWEEN YEAR(@FECHADESDE) AND YEAR(@FECHAHASTA)" & vbCrLf & _
+        "AND (YEAR(FECHAVENTA) * 12 + MONTH(FECHAVENTA)) BETWEEN (YEAR(@FECHADESDE) * 12 + MONTH(@FECHADESDE))" & vbCrLf & _
+        "AND (YEAR(@FECHAHASTA) * 12 + MONTH(@FECHAHASTA))" & vbCrLf & _
         "AND CODVENDEDOR =" & codvendedor & "),0) AS TOTALGENERAL, " & vbCrLf & _
         "ISNULL((SELECT SUM((TOTALEXENTA + TOTALGRAVADA + TOTALIVA) - TOTALDESCUENTO ) DEVOLUCION" & vbCrLf & _
         "FROM DEVOLUCION" & vbCrLf & _
@@ -348,7 +348,7 @@ Public Class GenerarComision
             End While
         Catch ex As Exception
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
         Return CStr(retorno)
