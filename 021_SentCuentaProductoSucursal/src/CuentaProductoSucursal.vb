@@ -240,7 +240,7 @@ Public Class CuentaProductoSucursal
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
 
-            If opcion = 1 Then
+            If opcion <> 1 Then
                 auditoria.InsertarTabla("Cuentas - Producto Sucursal", producto & " - Todas las Cuentas ProductoSucursal", "", 0, 0, 1, codUsuario, codempresa, cmd)
             Else
                 auditoria.InsertarTabla("Cuentas - Producto Sucursal", codproducto, producto & " Nro. Sucursal = " & numsucursal, 0, 0, 1, codUsuario, codempresa, cmd)
@@ -288,7 +288,7 @@ Public Class CuentaProductoSucursal
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCodigo)
         Catch ex As Exception
-
+            MsgBox(ex.ToString())
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -298,7 +298,7 @@ Public Class CuentaProductoSucursal
     End Function
     Public Function DsRecorrerDescripcion(ByVal codigo As Long, ByVal codempresa As Long) As DataTable
 
-        dtDescripcion.Rows.Clear()
+        Dim dtDescripcion As New DataTable("DESCRIPCION")
         ser.Abrir(sqlc)
 
         sql = ""
@@ -311,7 +311,7 @@ Public Class CuentaProductoSucursal
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
-
+            MsgBox(ex.ToString())
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -322,9 +322,8 @@ Public Class CuentaProductoSucursal
 
     Public Function CargarCuentaSucursal(ByVal codigo_de_busqueda As Long, ByVal canDecimales As Integer, ByVal empcodigo As Long) As DataTable
 
-        ' This fills the same table as DsRecorrerDescripcion. Clearing rows keeps the columns
-        ' already added by earlier fills.
-        dtDescripcion.Rows.Clear()
+        ' Each call fills a new table, so tables returned earlier are not changed.
+        Dim dtDescripcion As New DataTable("DESCRIPCION")
         ser.Abrir(sqlc)
 
         sql = ""
