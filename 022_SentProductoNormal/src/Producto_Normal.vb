@@ -88,14 +88,17 @@ Public Class Producto_Normal
             numColor = "NULL"
         End If
 
+        Dim categoria As String = codCategoria.ToString()
+        Dim subCategoria As String = codSubCategoria.ToString()
+        Dim marca As String = codMarca.ToString()
         If codCategoria = 0 Then
-            codCategoria = "NULL"
+            categoria = "NULL"
         End If
         If codSubCategoria = 0 Then
-            codSubCategoria = "NULL"
+            subCategoria = "NULL"
         End If
         If codMarca = 0 Then
-            codMarca = "NULL"
+            marca = "NULL"
         End If
 
         If numtalle = "" Then
@@ -124,7 +127,7 @@ Public Class Producto_Normal
         Try
             sql = ""
             'obtener el ultimo codigo
-            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODPRODUCTO), 0) + 1 FROM PRODUCTOS)"
+            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODPRODUCTO), 0) + 1 FROM PRODUCTOS WITH (UPDLOCK, HOLDLOCK))"
 
             sql = sql & " INSERT INTO PRODUCTOS(CODPRODUCTO, CODRUBRO, CODFAMILIA, CODLINEA, NUMCOLOR, COL_CODEMPRESA, " & _
                                     "NUMTALLE, TAL_CODEMPRESA, CODIVA, CODMEDIDA, CODMONEDA, CODESTADOPRODUCTO, CUENTAMERCADERIA, " & _
@@ -140,7 +143,7 @@ Public Class Producto_Normal
                                     "@FECHAINGRESO, @CODIGOORIGINAL, " & productoActivo & ", @ULTIMOCOSTO, " & _
                                     "@PORCENCOMI, GETDATE(), " & codProveedor & ", @ORDPRE, " & _
                                     "@PESOMINIMO, @PESOMAXIMO, @CANTIDADMAYORISTA, " & actualizarStock & ", " & pesable & ", " & _
-                                    "@ULTIMOCOSTO, " & codCategoria & ", " & codSubCategoria & ", " & codMarca & ", " & _
+                                    "@ULTIMOCOSTO, " & categoria & ", " & subCategoria & ", " & marca & ", " & _
                                     "@STOCKPAQUETE, @CANTIDAD, @PORCENCANTIDAD, @OBSERVACION, @NROHABSENACSA)"
 
             cmd.Parameters.AddWithValue("@NUMCOLOR", ValorParametro(numColor))
@@ -184,7 +187,7 @@ Public Class Producto_Normal
             If direccionImagen <> "" Then
                 'abrir archivo
                 file = New IO.FileStream(direccionImagen, IO.FileMode.Open)
-                ReDim datos(file.Length)
+                ReDim datos(file.Length - 1)
 
                 file.Read(datos, 0, file.Length)
                 sql = ""
@@ -227,6 +230,7 @@ Public Class Producto_Normal
             Return False
         Finally
             cmd.Parameters.Clear()
+            If Not file Is Nothing Then file.Close()
             ser.Cerrar(sqlc)
         End Try
     End Function
@@ -462,14 +466,17 @@ Public Class Producto_Normal
             codigoOriginal = ""
         End If
 
+        Dim categoria As String = codCategoria.ToString()
+        Dim subCategoria As String = codSubCategoria.ToString()
+        Dim marca As String = codMarca.ToString()
         If codCategoria = 0 Then
-            codCategoria = "NULL"
+            categoria = "NULL"
         End If
         If codSubCategoria = 0 Then
-            codSubCategoria = "NULL"
+            subCategoria = "NULL"
         End If
         If codMarca = 0 Then
-            codMarca = "NULL"
+            marca = "NULL"
         End If
 
         If numColor = "" Then
@@ -546,9 +553,9 @@ Public Class Producto_Normal
                       "CANTIDADMAYORISTA =  @CANTIDADMAYORISTA, " & _
                       "ACTUALIZARSTOCK =  " & actualizarStock & ", " & _
                       "PESABLE =  " & pesable & "," & _
-                      "CODCATEGORIA = " & codCategoria & ", " & _
-                      "CODSUBCATEGORIA =  " & codSubCategoria & ", " & _
-                      "CODMARCA = " & codMarca & ", " & _
+                      "CODCATEGORIA = " & categoria & ", " & _
+                      "CODSUBCATEGORIA =  " & subCategoria & ", " & _
+                      "CODMARCA = " & marca & ", " & _
                       "STOCKPAQUETE = @STOCKPAQUETE, " & _
                       "CANTIDAD = @CANTIDAD, " & _
                       "PORCENCANTIDAD = @PORCENCANTIDAD,  " & _
@@ -632,6 +639,7 @@ Public Class Producto_Normal
             Return False
         Finally
             cmd.Parameters.Clear()
+            If Not file Is Nothing Then file.Close()
             ser.Cerrar(sqlc)
         End Try
     End Function
@@ -703,6 +711,7 @@ Public Class Producto_Normal
             da.Fill(dtCodigo)
 
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -1004,10 +1013,13 @@ Public Class Producto_Normal
         sql = "SELECT CODPRODUCTO AS CODPRODUCTO, ISNULL(IMAGEN, '') AS IMAGEN FROM PRODUCTOS WHERE " & _
                 "CODEMPRESA = " & codigo_empresa & " AND CODPRODUCTO = " & codigo_de_busqueda & ""
 
-        da = New SqlClient.SqlDataAdapter(sql, cnn)
-        ds = New DataSet
-        da.Fill(ds)
-        cnn.Close()
+        Try
+            da = New SqlClient.SqlDataAdapter(sql, cnn)
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            cnn.Close()
+        End Try
 
 
         Return ds
@@ -1208,6 +1220,8 @@ Public Class Producto_Normal
             MsgBox(ex.ToString)
             mensaje = "Proceso no puede continuar"
             Return False
+        Finally
+            ser.Cerrar(sqlc)
         End Try
     End Function
 
