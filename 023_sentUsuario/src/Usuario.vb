@@ -38,12 +38,17 @@ Public Class Usuario
 
         b = DateTime.Parse(Now(), formato)
         strFecha = CStr(b)
-        tempUsuario = sentFuncion.MaximoMas1("CODUSUARIO", "USUARIO", cnn)
-        If tempUsuario = 0 Then
-            tempUsuario = 1
-        End If
         Dim myTrans As SqlClient.SqlTransaction
-        myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarUsuario")
+        Try
+            tempUsuario = sentFuncion.MaximoMas1("CODUSUARIO", "USUARIO", cnn)
+            If tempUsuario = 0 Then
+                tempUsuario = 1
+            End If
+            myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarUsuario")
+        Catch
+            ser.Cerrar(cnn)
+            Throw
+        End Try
         cmd.Connection = cnn
         cmd.Transaction = myTrans
         Try
@@ -177,8 +182,11 @@ Public Class Usuario
 
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
@@ -196,8 +204,11 @@ Public Class Usuario
         " ORDER BY DESUSUARIO"
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
@@ -214,9 +225,11 @@ Public Class Usuario
 
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
         Return ds
 
@@ -232,9 +245,11 @@ Public Class Usuario
 
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
         Return ds
 
@@ -249,8 +264,11 @@ Public Class Usuario
         & "CODEMPRESA = " & Codigo_De_Empresa & " "
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
@@ -266,9 +284,11 @@ Public Class Usuario
         & "MODULOS M, SISTEMAS S  WHERE M.CODSISTEMAS=S.CODSISTEMAS And  M.CODMODULO = " & Codigo_De_Modulo & " "
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
         Return ds
 
@@ -288,8 +308,11 @@ Public Class Usuario
         & "MU.CODMODULO = " & Codigo_De_Modulo & " And MU.CODEMPRESA = " & Codigo_De_Empresa & " "
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
         Return ds
 
@@ -305,7 +328,7 @@ Public Class Usuario
 
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
         End Try
@@ -337,6 +360,9 @@ Public Class Usuario
                 dr.Close()
                 ser.Cerrar(cnn)
             End Try
+        Catch
+            ser.Cerrar(cnn)
+            Throw
         Finally
 
         End Try
@@ -357,8 +383,11 @@ Public Class Usuario
         & "WHERE M.CODSISTEMAS = " & Codigo_De_Sistemas & " AND MU.CODMODULO = M.CODMODULO AND MU.CODUSUARIO = " & Codigo_De_Usuario & " "
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
