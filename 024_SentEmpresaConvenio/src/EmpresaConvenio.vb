@@ -24,16 +24,16 @@ Public Class EmpresaConvenio
 
     Public Function Insertar(ByVal codigo As String, ByVal descripcion As String, porcentaje As String, ByVal codUsuario As Long, ByVal codEmpresa As Long) As Boolean
         ser.Abrir(sqlc)
-        myTrans = sqlc.BeginTransaction(IsolationLevel.Snapshot, "InsertarEmpresa")
+        myTrans = sqlc.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarEmpresa")
         cmd.Connection = sqlc
         cmd.Transaction = myTrans
         Try
             sql = ""
             ' Next code is the highest existing one plus one, or 1 on an empty table: with a
-            ' highest of 7 the new row gets 8. It is computed inside the same snapshot transaction
-            ' as the insert.
+            ' highest of 7 the new row gets 8. It is computed under a range lock held by the same
+            ' transaction as the insert.
             sql = "DECLARE @CODIGO AS NUMERIC(18) " & _
-            "SET @CODIGO = (SELECT ISNULL(MAX(CODEMPRESACONV), 0) + 1 FROM EMPRESACONVENIO) " & _
+            "SET @CODIGO = (SELECT ISNULL(MAX(CODEMPRESACONV), 0) + 1 FROM EMPRESACONVENIO WITH (UPDLOCK, HOLDLOCK)) " & _
             "INSERT INTO EMPRESACONVENIO(CODEMPRESACONV, NUMEMPRESACONV, DESEMPRESACONV, PORCENTAJE, " & _
                              "CODUSUARIO, CODEMPRESA, FECGRA) " & _
             "VALUES(@CODIGO, @NUMEMPRESACONV, @DESEMPRESACONV, @PORCENTAJE, " & _
@@ -145,7 +145,7 @@ Public Class EmpresaConvenio
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
-            auditoria.InsertarTabla("EmpresaConvenio", _
+            auditoria.InsertarTabla("EMPRESA CONVENIO", _
                                     numcodigo, _
                                     descripcion, 0, 0, 1, _
                                     codUsuario, _
@@ -207,6 +207,7 @@ Public Class EmpresaConvenio
             da.Fill(dtDescripcion)
             Return dtDescripcion
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -214,8 +215,8 @@ Public Class EmpresaConvenio
     End Function
 
     Public Function DsRecorrerDescripcionVenta(ByVal codigo_de_busqueda As Long, ByVal cod_empresa As Long) As DataSet
-        ' Unlike the other lookups, this builds a new DataSet on each call and has no error
-        ' handling, so a failed query reaches the caller.
+        ' Unlike the other lookups, this builds a new DataSet on each call. It catches no
+        ' errors, so a failed query reaches the caller.
         cnn = New SqlConnection
         cnn = ser.Abrir
         da = New SqlDataAdapter
@@ -227,8 +228,11 @@ Public Class EmpresaConvenio
               "AND E.CODEMPRESA = " & cod_empresa & ""
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
