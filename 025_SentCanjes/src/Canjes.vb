@@ -58,8 +58,8 @@ Public Class Canjes
             sql = "DECLARE @EXISTE INTEGER, @CONDICION INTEGER, @NUMEROCOMPROBANTE INTEGER, @NUMORDEN INTEGER, @CODIGO AS NUMERIC(18) " & _
              "SET @CODIGO = (SELECT ISNULL(MAX(CODCANJE), 0) + 1 FROM CANJE) " & _
              "SET @CONDICION = 10 " & _
-             "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & CodEmpresa & " AND D.CODSUCURSAL = " & Sucursal & _
-                " AND D.IP = @IP AND D.CODCOMPROBANTE = " & TipoComprobante & ") " & _
+             "SET @NUMORDEN = ISNULL((SELECT D.ULTIMO+1 AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & CodEmpresa & " AND D.CODSUCURSAL = " & Sucursal & _
+                " AND D.IP = @IP AND D.CODCOMPROBANTE = " & TipoComprobante & "), 1) " & _
              "WHILE @CONDICION = 10 " & _
                 "	BEGIN " & _
                     "		SELECT @EXISTE=ISNULL(MAX(CODCANJE),0) FROM CANJE " & _
@@ -235,8 +235,9 @@ Public Class Canjes
 
             ' The transfer mark is set to the caller's ESTADOCANJE. Eliminar resets it to 0 only
             ' when it holds 1.
-            funcion.ExecuteScalar("UPDATE TRANFERENCIA SET ESTADOCANJE = " & ESTADOCANJE & " WHERE CODTRANSFERENCIA = " & CodTransferencia & " ")
             cmd.Parameters.Clear()
+            cmd.CommandText = "UPDATE TRANFERENCIA SET ESTADOCANJE = " & ESTADOCANJE & " WHERE CODTRANSFERENCIA = " & CodTransferencia & " "
+            cmd.ExecuteNonQuery()
 
             ' The audit call receives cmd, which carries the open transaction. If it throws, the
             ' Catch rolls back the whole voucher. The three flags after the line count are 1,0,0
@@ -370,8 +371,9 @@ Public Class Canjes
 
         Try
             sql = ""
-            sql = "SELECT AD.CODCANJE AS CODCANJE, AD.CODPRODUCTO AS CODPRODUCTO, AD.CANTIDADCANJE AS CANTIDAD, A.CODSUCURSAL AS SUCURSALORIGEN, A.SUCURSALDESTINO AS SUCURSALDESTINO " & _
-            "FROM CANJESDETALLE AD, CANJE A WHERE AD.CODCANJE = " & cod_CANJE & " AND AD.CODCANJE = A.CODCANJE"
+            sql = "SELECT AD.CODCANJE AS CODCANJE, AD.CODPRODUCTO AS CODPRODUCTO, AD.CANTIDADCANJE AS CANTIDAD, A.CODSUCURSAL AS SUCURSALORIGEN, A.SUCURSALDESTINO AS SUCURSALDESTINO, " & _
+            "ISNULL(AD.LOTE, '') AS lote, isnull(CONVERT(VARCHAR(10), AD.FECHAVCTO, 103), '') AS vencimiento " & _
+            "FROM CANJEDETALLE AD, CANJE A WHERE AD.CODCANJE = " & cod_CANJE & " AND AD.CODCANJE = A.CODCANJE"
             Dim cantidad As String
             cmd.CommandText = sql
             da = New SqlDataAdapter(cmd)
@@ -393,12 +395,12 @@ Public Class Canjes
                  " AND CODPRODUCTO = " & detanterior.Rows(i).Item("CODPRODUCTO") & " " & vbCrLf
                 sql = sql & " UPDATE PRODUCTOSUCURSALvencimiento SET CANTIDAD = CANTIDAD + " & cantidad & " WHERE CODSUCURSAL = " & detanterior.Rows(i).Item("SUCURSALORIGEN") & _
                 " AND CODPRODUCTO = " & detanterior.Rows(i).Item("CODPRODUCTO") & " and lote = @ALOTE" & i & " and fechavcto = @AVTO" & i & " " & vbCrLf
-                sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - " & cantidad & " WHERE CODSUCURSAL = " & detanterior.Rows(i).Item("SUCURSALDESTINO") & _
+                sql = sql & " UPDATE PRODUCTOSUCURSALvencimiento SET CANTIDAD = CANTIDAD - " & cantidad & " WHERE CODSUCURSAL = " & detanterior.Rows(i).Item("SUCURSALDESTINO") & _
                           " AND CODPRODUCTO = " & detanterior.Rows(i).Item("CODPRODUCTO") & " and lote = @ALOTE" & i & " and fechavcto = @AVTO" & i & " " & vbCrLf
                 AgregarParametro("@ALOTE" & i, detanterior.Rows(i).Item("lote"))
                 AgregarParametro("@AVTO" & i, detanterior.Rows(i).Item("vencimiento"))
             Next
-            sql = sql & " DELETE FROM CANJESDETALLE WHERE CODCANJE = " & cod_CANJE & " " & vbCrLf
+            sql = sql & " DELETE FROM CANJEDETALLE WHERE CODCANJE = " & cod_CANJE & " " & vbCrLf
             sql = sql & " UPDATE CANJE SET CODMONEDA = " & codigo_moneda & _
             ", CODUSUARIO = " & codigo_usuario & _
             ", CODSUCURSAL = " & sucursalorigen & ", SUCURSALDESTINO = " & sucursaldestino & _
@@ -443,9 +445,10 @@ Public Class Canjes
                     ano_pro = CDate(detalles.Rows(i).Item("vencimiento")).Year
                     end_day = (Date.DaysInMonth(ano_pro, mes_pro))
                     fecha_vto = end_day & "/" & mes_pro & "/" & ano_pro
-                    sql = sql & " INSERT INTO CANJESDETALLE(CODCANJE,CODPRODUCTO,CANTIDADCANJE,COSTOPROMEDIO,COSTOULTIMO,LINEANUMERO, lote, fechavcto) VALUES (" & cod_CANJE & ",@MCODPRODUCTO" & i & ", @MCANTIDAD" & i & ", @MCOSTOPROMEDIO" & i & ", @MCOSTO" & i & "," & i & ", @MLOTE" & i & ", '" & fecha_vto & "' ) " & vbCrLf
+                    sql = sql & " INSERT INTO CANJEDETALLE(CODCANJE,CODPRODUCTO,CANTIDADCANJE,COSTOPROMEDIO,COSTOULTIMO,LINEANUMERO, lote, fechavcto) VALUES (" & cod_CANJE & ",@MCODPRODUCTO" & i & ", @MCANTIDAD" & i & ", @MCOSTOPROMEDIO" & i & ", @MCOSTO" & i & "," & i & ", @MLOTE" & i & ", '" & fecha_vto & "' ) " & vbCrLf
                 Else
-                    sql = sql & " INSERT INTO CANJESDETALLE(CODCANJE,CODPRODUCTO,CANTIDADCANJE,COSTOPROMEDIO,COSTOULTIMO,LINEANUMERO) VALUES (" & cod_CANJE & ",@MCODPRODUCTO" & i & ", @MCANTIDAD" & i & ", @MCOSTOPROMEDIO" & i & ", @MCOSTO" & i & "," & i & ") " & vbCrLf
+                    fecha_vto = ""
+                    sql = sql & " INSERT INTO CANJEDETALLE(CODCANJE,CODPRODUCTO,CANTIDADCANJE,COSTOPROMEDIO,COSTOULTIMO,LINEANUMERO) VALUES (" & cod_CANJE & ",@MCODPRODUCTO" & i & ", @MCANTIDAD" & i & ", @MCOSTOPROMEDIO" & i & ", @MCOSTO" & i & "," & i & ") " & vbCrLf
                 End If
                 Dim existe As Integer = 0
                 ' Existence is checked against the table as it is before the batch runs. Rows that
@@ -453,7 +456,7 @@ Public Class Canjes
                 existe = funcion.Validar_Tabla("CODPRODUCTO", "PRODUCTOSUCURSAL", "CODSUCURSAL", sucursalorigen & "' AND CODPRODUCTO = " & detalles.Rows.Item(i).Item("CodProducto") & " ---", codigo_empresa)
                 vencimiento = 0
                 Dim existevto As Integer = 0
-                existevto = funcion.Validar_Tabla("CODPRODUCTO", "PRODUCTOSUCURSALvencimiento", "CODSUCURSAL", sucursalorigen & "' AND CODPRODUCTO = " & detalles.Rows(i).Item("CodProducto") & " AND VENCIMIENTO = '" & fecha_vto & "' AND LOTE = '" & detalles.Rows(i).Item("lote").ToString.Replace("'", "''") & "' ---", codigo_empresa)
+                existevto = funcion.Validar_Tabla("CODPRODUCTO", "PRODUCTOSUCURSALvencimiento", "CODSUCURSAL", sucursalorigen & "' AND CODPRODUCTO = " & detalles.Rows(i).Item("CodProducto") & " AND FECHAVCTO = '" & fecha_vto & "' AND LOTE = '" & detalles.Rows(i).Item("lote").ToString.Replace("'", "''") & "' ---", codigo_empresa)
 
                 cantidad = detalles.Rows.Item(i).Item("Cantidad")
                 cantidad = cantidad.Replace(".", "")
@@ -470,20 +473,20 @@ Public Class Canjes
                    " AND CODPRODUCTO = @MCODPRODUCTO" & i & " " & vbCrLf
                 End If
                 '---- VENCIMIENTO -----
-                If existevto = 0 Then
+                If fecha_vto <> "" AndAlso existevto = 0 Then
                     sql = sql & " INSERT INTO PRODUCTOSUCURSALvencimiento(CODPRODUCTO, CODSUCURSAL, " & _
-                    "CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA, vencimiento, lote) " & _
+                    "CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA, FECHAVCTO, lote) " & _
                     "VALUES (@MCODPRODUCTO" & i & ", " & _
                     sucursalorigen & ",@MNEGCANTIDAD" & i & ", 0,  @MFECHACANJE,GETDATE(), '" & fecha_vto & "', @MLOTE" & i & " ) " & vbCrLf
-                Else
+                ElseIf fecha_vto <> "" Then
                     sql = sql & " UPDATE PRODUCTOSUCURSALvencimiento SET CANTIDAD = CANTIDAD - @MCANTIDAD" & i & _
-                    "  WHERE CODSUCURSAL = " & sucursalorigen & " AND CODPRODUCTO = @MCODPRODUCTO" & i & " and vencimiento = '" & fecha_vto & "' AND LOTE = @MLOTE" & i & " " & vbCrLf
+                    "  WHERE CODSUCURSAL = " & sucursalorigen & " AND CODPRODUCTO = @MCODPRODUCTO" & i & " and FECHAVCTO = '" & fecha_vto & "' AND LOTE = @MLOTE" & i & " " & vbCrLf
                 End If
 
                 existe = 0
                 existe = funcion.Validar_Tabla("CODPRODUCTO", "PRODUCTOSUCURSAL", "CODSUCURSAL", sucursaldestino & "' AND CODPRODUCTO = " & detalles.Rows.Item(i).Item("CodProducto") & " ---", codigo_empresa)
                 existevto = 0
-                existevto = funcion.Validar_Tabla("CODPRODUCTO", "PRODUCTOSUCURSALvencimiento", "CODSUCURSAL", sucursaldestino & "' AND CODPRODUCTO = " & detalles.Rows.Item(i).Item("CodProducto") & " AND VENCIMIENTO = '" & fecha_vto & "' AND LOTE = '" & detalles.Rows(i).Item("lote").ToString.Replace("'", "''") & "' ---", codigo_empresa)
+                existevto = funcion.Validar_Tabla("CODPRODUCTO", "PRODUCTOSUCURSALvencimiento", "CODSUCURSAL", sucursaldestino & "' AND CODPRODUCTO = " & detalles.Rows.Item(i).Item("CodProducto") & " AND FECHAVCTO = '" & fecha_vto & "' AND LOTE = '" & detalles.Rows(i).Item("lote").ToString.Replace("'", "''") & "' ---", codigo_empresa)
                 If existe = 0 Then
                     sql = sql & " INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, " & _
                     "CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) " & _
@@ -494,14 +497,14 @@ Public Class Canjes
                     " WHERE CODSUCURSAL = " & sucursaldestino & " AND CODPRODUCTO = @MCODPRODUCTO" & i & " " & vbCrLf
                 End If
                 '------- VENCIMIENTO -----------
-                If existevto = 0 Then
+                If fecha_vto <> "" AndAlso existevto = 0 Then
                     sql = sql & " INSERT INTO PRODUCTOSUCURSALvencimiento(CODPRODUCTO, CODSUCURSAL, " & _
-                    "CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA, vencimiento, lote) " & _
+                    "CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA, FECHAVCTO, lote) " & _
                     "VALUES (@MCODPRODUCTO" & i & ", " & _
                     sucursaldestino & ",@MCANTIDAD" & i & ", 0,  @MFECHACANJE,GETDATE(), '" & fecha_vto & "', @MLOTE" & i & " ) " & vbCrLf
-                Else
+                ElseIf fecha_vto <> "" Then
                     sql = sql & " UPDATE PRODUCTOSUCURSALvencimiento SET CANTIDAD = CANTIDAD + @MCANTIDAD" & i & _
-                    "  WHERE CODSUCURSAL = " & sucursaldestino & " AND CODPRODUCTO = @MCODPRODUCTO" & i & " and vencimiento = '" & fecha_vto & "' AND LOTE = @MLOTE" & i & " " & vbCrLf
+                    "  WHERE CODSUCURSAL = " & sucursaldestino & " AND CODPRODUCTO = @MCODPRODUCTO" & i & " and FECHAVCTO = '" & fecha_vto & "' AND LOTE = @MLOTE" & i & " " & vbCrLf
                 End If
             Next
             ' One round trip runs every reversal, delete, header update and new line. A failure in
@@ -695,7 +698,7 @@ Public Class Canjes
 		Catch ex As Exception
             ProductoSucursal = 0.0
 		Finally
-			dr.Close()
+			If dr IsNot Nothing Then dr.Close()
 			ser.Cerrar(sqlc)
 		End Try
     End Function
