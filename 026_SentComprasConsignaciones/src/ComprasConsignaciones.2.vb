@@ -21,14 +21,14 @@ Partial Public Class ComprasConsignaciones
         cmd.Transaction = myTrans
         Try
             sql = ""
-            sql = "DECLARE @CODCOMPRA NUMERIC(18,5) SET @CODCOMPRA = (SELECT ISNULL(MAX(CODCOMPRA),0) + 1 FROM COMPRAS )" & _
+            sql = "DECLARE @CODCOMPRA NUMERIC(18,5) SET @CODCOMPRA = (SELECT ISNULL(MAX(CODCOMPRA),0) + 1 FROM COMPRAS WITH (UPDLOCK, HOLDLOCK) )" & _
                 "INSERT INTO COMPRAS(CODCOMPRA, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODPROVEEDOR, CODCOMPROBANTE, " & _
                                     "NUMCOMPRA, FECHACOMPRA, NUMRESPONSABLE, RES_CODEMPRESA, COTIZACION1, COTIZACION2, TOTALEXENTA, " & _
                                     "TOTALGRAVADA, TOTALIVA, TOTALCOMPRA,TOTALDESCUENTO, BASEIMPONIBLE, FECGRA, CODTIPOGASTODET, CODCENTRO, MODALIDADPAGO, IMPORTACION, ESTADO,NROTIMBRADO)  " & _
                      "VALUES (@CODCOMPRA," & codigo_moneda & ", " & codigo_usuario & ", " & codigo_empresa & ", " & _
                        codigo_sucursal & ", " & codigo_proveedor & ", " & codigo_comprobante & ", @NUMCOMPRA, " & _
-                       "@FECHACOMPRA, @NUMRESPONSABLE, " & codigo_empresa & ", " & cotizacion1 & ", " & cotizacion2 & ", " & _
-                       total_exenta & ", " & total_gravada & ", " & total_iva & ", " & total_compra & ", " & total_descuento & ", " & baseImponible & ", GETDATE(), " & _
+                       "@FECHACOMPRA, @NUMRESPONSABLE, " & codigo_empresa & ", @COTIZACION1, @COTIZACION2, " & _
+                       "@TOTALEXENTA, @TOTALGRAVADA, @TOTALIVA, @TOTALCOMPRA, @TOTALDESCUENTO, @BASEIMPONIBLE, GETDATE(), " & _
                        codigo_tipogastodet & ", " & codigo_centrocosto & ", " & modalidadPago & ", " & "0, 3, @NROTIMBRADO) SELECT @CODCOMPRA AS CODCOMPRA "
 
             cmd.CommandText = sql
@@ -37,6 +37,14 @@ Partial Public Class ComprasConsignaciones
             cmd.Parameters.AddWithValue("@FECHACOMPRA", If(fecha_compra, ""))
             cmd.Parameters.AddWithValue("@NUMRESPONSABLE", If(numresponsable, ""))
             cmd.Parameters.AddWithValue("@NROTIMBRADO", If(NROTIMBRADO, ""))
+            cmd.Parameters.AddWithValue("@COTIZACION1", cotizacion1)
+            cmd.Parameters.AddWithValue("@COTIZACION2", cotizacion2)
+            cmd.Parameters.AddWithValue("@TOTALEXENTA", total_exenta)
+            cmd.Parameters.AddWithValue("@TOTALGRAVADA", total_gravada)
+            cmd.Parameters.AddWithValue("@TOTALIVA", total_iva)
+            cmd.Parameters.AddWithValue("@TOTALCOMPRA", total_compra)
+            cmd.Parameters.AddWithValue("@TOTALDESCUENTO", total_descuento)
+            cmd.Parameters.AddWithValue("@BASEIMPONIBLE", baseImponible)
             Dim intcodigocompra As Long
             dr = cmd.ExecuteReader()
             While (dr.Read())
@@ -129,7 +137,7 @@ Partial Public Class ComprasConsignaciones
             sql = ""
             If nroordenpago.Trim = "" Then
                 sql = "DECLARE @NUMERO AS NUMERIC(18) " & _
-                " SET @NUMERO = (SELECT ISNULL(MAX(NROORDEN), 0) + 1 FROM ORDENPAGO WHERE CODEMPRESA = " & codigo_empresa & " ) " &
+                " SET @NUMERO = (SELECT ISNULL(MAX(NROORDEN), 0) + 1 FROM ORDENPAGO WITH (UPDLOCK, HOLDLOCK) WHERE CODEMPRESA = " & codigo_empresa & " ) " &
                 "INSERT INTO ORDENPAGO (NROORDEN, CODMONEDA, CODPROVEEDOR, CODSUCURSAL, FECORDEN, CONCEPTO, " &
                 " IMPORTE, CODUSUARIO, CODEMPRESA, FECGRA, COTIZACION1, COTIZACION2, ESTADO, CODCOMPRA) " &
                 " VALUES (@NUMERO, " & codigo_moneda & ", " & codigo_proveedor & ", " & codigo_sucursal & ", " &
@@ -211,7 +219,7 @@ Partial Public Class ComprasConsignaciones
                 imprimecheque = funcion.Descripcion_Tabla("IMPRIMECHEQUE", "TIPODEBITO", "CODTIPODEBITO", detCheque.Rows(c).Item("CODTIPODEBITO"), codigo_empresa)
                 If codleido = 0 Then
                     sql = " DECLARE @CODIGODEBITO AS NUMERIC(25), @CONDICION INTEGER, @NUMEROCOMPROBANTE INTEGER, @NUMORDEN INTEGER, @EXISTE NUMERIC(18) " & _
-                    "SET @CODIGODEBITO = (SELECT ISNULL(MAX(CODDEBITO), 0) + 1 FROM DEBITOS) " & _
+                    "SET @CODIGODEBITO = (SELECT ISNULL(MAX(CODDEBITO), 0) + 1 FROM DEBITOS WITH (UPDLOCK, HOLDLOCK)) " & _
                     "SET @CONDICION = 10 " & _
                     "SET @NUMORDEN = " & detCheque.Rows(c).Item("NUMERO") & " " & _
                     "WHILE @CONDICION = 10 " & _
@@ -239,7 +247,7 @@ Partial Public Class ComprasConsignaciones
                     " " & cotizacionuno & ", " & cotizaciondos & ", " & codigo_usuario & ", " & codigo_empresa & ", GETDATE (), " & detCheque.Rows(c).Item("CODTIPOCHEQUE") & ",  " & _
                     " @FECHAVENCIMIENTO, " & condadd & ", 0)"
                     If imprimecheque = 1 Then
-                        sql = sql & "UPDATE CHEQUERA SET ULTIMONUMERO =  @NUMEROCOMPROBANTE WHERE CODTIPOCHEQUE = " & detCheque.Rows(c).Item("CODTIPODEBITO") & " AND CODEMPRESA = " & codigo_empresa & " " & _
+                        sql = sql & "UPDATE CHEQUERA SET ULTIMONUMERO =  @NUMEROCOMPROBANTE WHERE CODTIPOCHEQUE = " & detCheque.Rows(c).Item("CODTIPOCHEQUE") & " AND CODEMPRESA = " & codigo_empresa & " " & _
                         "AND NUMCUENTA = @NUMCUENTA AND CODBANCO = " & detCheque.Rows(c).Item("CODBANCO") & ""
                     End If
                     sql = sql & " SELECT @CODIGODEBITO AS CODIGODEBITO "
@@ -263,7 +271,7 @@ Partial Public Class ComprasConsignaciones
                 End If
                 sql = ""
                 'Asignar debitos
-                sql = "DECLARE @CODAFECTADA NUMERIC(18) SET @CODAFECTADA = (SELECT ISNULL(MAX(CODAFECTADA),0) + 1 FROM ORDENPAGOCHEQUE) " & _
+                sql = "DECLARE @CODAFECTADA NUMERIC(18) SET @CODAFECTADA = (SELECT ISNULL(MAX(CODAFECTADA),0) + 1 FROM ORDENPAGOCHEQUE WITH (UPDLOCK, HOLDLOCK)) " & _
                     "INSERT INTO ORDENPAGOCHEQUE(CODAFECTADA, CODDEBITO, NROORDEN, CODEMPRESA, CODMONEDA, COTIZACION1, " & _
                     "COTIZACION2, IMPORTE, IMPORTEPAGO) VALUES (@CODAFECTADA, " & codleido_debito & ", @NROORDEN, " & codigo_empresa & ", " & rowDetalle("CODMONEDA") & ", " & _
                     "" & cotizacionuno & ", " & cotizaciondos & ", " & "" & importe & ", " & importe & ")"
@@ -420,7 +428,7 @@ Partial Public Class ComprasConsignaciones
                                 "		AND CODPRODUCTO = @CODPRODUCTO " & _
                                 "		AND CODEMPRESA = @CODEMPRESA) " & _
                                 "	BEGIN " & _
-                                "		UPDATE PRECIO SET PRECIOVENTA = ROUND(@PRECIOVENTA * " & cotizacion1 & " / @COTIZACION, 5) " & _
+                                "		UPDATE PRECIO SET PRECIOVENTA = ROUND(@PRECIOVENTA * " & cotizacion1 & " / @COTIZACION, " & canDecimales & ") " & _
                                 "		WHERE CODTIPOCLIENTE = @CODTIPOCLIENTE " & _
                                 "		AND CODSUCURSAL = @CODSUCURSAL " & _
                                 "		AND CODPRODUCTO = @CODPRODUCTO " & _
