@@ -76,7 +76,7 @@ Partial Public Class ComprasConsignaciones
             sql = "UPDATE COMPRAS SET CODMONEDA = " & codigo_moneda & ", CODUSUARIO = " & codigo_usuario & "," &
                 " CODSUCURSAL = " & codigo_sucursal & ", CODPROVEEDOR = " & codigo_proveedor & "," &
                 " CODCOMPROBANTE = " & codigo_comprobante & ", NUMCOMPRA = '" & numero_compra.Replace("'", "''") & "'," &
-                " FECHACOMPRA = '" & fecha_compra & "', COTIZACION1 = @COTIZACION1, COTIZACION2 = @COTIZACION2," &
+                " FECHACOMPRA = @FECHACOMPRA, COTIZACION1 = @COTIZACION1, COTIZACION2 = @COTIZACION2," &
                 " TOTALEXENTA = @TOTALEXENTA, TOTALGRAVADA = @TOTALGRAVADA, TOTALIVA = @TOTALIVA," &
                 " TOTALCOMPRA = @TOTALCOMPRA, TOTALDESCUENTO = @TOTALDESCUENTO," &
                 " BASEIMPONIBLE = @BASEIMPONIBLE, FECGRA = GETDATE(), CODTIPOGASTODET = " & codigo_tipogastodet & ", CODCENTRO = " & codigo_centrocosto & "," &
@@ -85,14 +85,15 @@ Partial Public Class ComprasConsignaciones
             ' cmd is shared by every statement, so each parameterized statement clears the
             ' previous parameter set before adding its own.
             cmd.Parameters.Clear()
-            cmd.Parameters.AddWithValue("@COTIZACION1", cotizacion1)
-            cmd.Parameters.AddWithValue("@COTIZACION2", cotizacion2)
-            cmd.Parameters.AddWithValue("@TOTALEXENTA", total_exenta)
-            cmd.Parameters.AddWithValue("@TOTALGRAVADA", total_gravada)
-            cmd.Parameters.AddWithValue("@TOTALIVA", total_iva)
-            cmd.Parameters.AddWithValue("@TOTALCOMPRA", total_compra)
-            cmd.Parameters.AddWithValue("@TOTALDESCUENTO", total_descuento)
-            cmd.Parameters.AddWithValue("@BASEIMPONIBLE", baseImponible)
+            cmd.Parameters.AddWithValue("@FECHACOMPRA", fecha_compra)
+            cmd.Parameters.AddWithValue("@COTIZACION1", cotizacion1.Replace(".", "").Replace(",", "."))
+            cmd.Parameters.AddWithValue("@COTIZACION2", cotizacion2.Replace(".", "").Replace(",", "."))
+            cmd.Parameters.AddWithValue("@TOTALEXENTA", total_exenta.Replace(".", "").Replace(",", "."))
+            cmd.Parameters.AddWithValue("@TOTALGRAVADA", total_gravada.Replace(".", "").Replace(",", "."))
+            cmd.Parameters.AddWithValue("@TOTALIVA", total_iva.Replace(".", "").Replace(",", "."))
+            cmd.Parameters.AddWithValue("@TOTALCOMPRA", total_compra.Replace(".", "").Replace(",", "."))
+            cmd.Parameters.AddWithValue("@TOTALDESCUENTO", total_descuento.Replace(".", "").Replace(",", "."))
+            cmd.Parameters.AddWithValue("@BASEIMPONIBLE", baseImponible.Replace(".", "").Replace(",", "."))
             cmd.ExecuteNonQuery()
 
             For i = 0 To detalles.Rows.Count - 1
@@ -347,6 +348,7 @@ Partial Public Class ComprasConsignaciones
                 If Not myTrans.Connection Is Nothing Then
                     Return False
                 End If
+            Catch invEx As InvalidOperationException
             End Try
 
             MsgBox("Error" & vbCrLf & ex.Message)
