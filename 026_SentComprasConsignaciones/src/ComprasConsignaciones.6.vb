@@ -37,6 +37,7 @@ Partial Public Class ComprasConsignaciones
             da = New SqlDataAdapter(cmd)
             da.Fill(dtFormaPago)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ' In Finally so the connection is closed even when the fill fails.
             ser.Cerrar(sqlc)
@@ -69,6 +70,7 @@ Partial Public Class ComprasConsignaciones
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCheque)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -92,6 +94,7 @@ Partial Public Class ComprasConsignaciones
             da = New SqlDataAdapter(cmd)
             da.Fill(dtTarjeta)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -112,6 +115,7 @@ Partial Public Class ComprasConsignaciones
             da = New SqlDataAdapter(cmd)
             da.Fill(dtNotaCredito)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -134,9 +138,8 @@ Partial Public Class ComprasConsignaciones
         Dim mes As String = CDate(FechaCompra).Month
         Dim anho As String = CDate(FechaCompra).Year
 
-        ' The month is not zero-padded: March gives "01/3/" plus the year. The server casts it to
-        ' DATETIME using its session date format, so this day-first string relies on that format
-        ' being day-first too.
+        ' The month is not zero-padded: March gives "01/3/" plus the year. The range bounds are
+        ' sent to the server as date values, so its session date format does not affect them.
         FechaDesde = "01/" & mes & "/" & anho
 
         sql = ""
@@ -165,8 +168,8 @@ Partial Public Class ComprasConsignaciones
             ' The command is a shared field, so parameters from an earlier call are cleared before
             ' adding these.
             cmd.Parameters.Clear()
-            cmd.Parameters.AddWithValue("@FechaDesde", FechaDesde)
-            cmd.Parameters.AddWithValue("@FechaCompra", FechaCompra)
+            cmd.Parameters.AddWithValue("@FechaDesde", CDate(FechaDesde))
+            cmd.Parameters.AddWithValue("@FechaCompra", CDate(FechaCompra))
             da = New SqlDataAdapter(cmd)
             da.Fill(dtAcumulado)
             ' Clears again so these parameters are not sent with the next query on the shared
