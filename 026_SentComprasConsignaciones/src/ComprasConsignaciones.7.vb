@@ -412,7 +412,7 @@ Partial Public Class ComprasConsignaciones
                                                 "" & codigo_empresa & ", GETDATE (), " & NumeroSql(detCheque.Rows(contador).Item("CODTIPOCHEQUE")) & ",  " & " '" & TextoSql(detCheque.Rows(contador).Item("VENCIMIENTO")) &
                                                 "', " & existe_cheque & ", 0)"
                     If tipodebito = 1 Then
-                        sql = sql + "UPDATE CHEQUERA SET ULTIMONUMERO =  @NUMEROCOMPROBANTE WHERE CODTIPOCHEQUE = " & NumeroSql(detCheque.Rows(contador).Item("CODTIPODEBITO")) & " AND CODEMPRESA = " & codigo_empresa & " " & _
+                        sql = sql + "UPDATE CHEQUERA SET ULTIMONUMERO =  @NUMEROCOMPROBANTE WHERE CODTIPOCHEQUE = " & NumeroSql(detCheque.Rows(contador).Item("CODTIPOCHEQUE")) & " AND CODEMPRESA = " & codigo_empresa & " " & _
                                                 "AND NUMCUENTA = '" & TextoSql(detCheque.Rows(contador).Item("CUENTA")) & "' AND CODBANCO = " & NumeroSql(detCheque.Rows(contador).Item("CODBANCO")) & ""
                     End If
                     ' Returns the debit code so the payment order and the purchase can refer to
@@ -615,8 +615,8 @@ Partial Public Class ComprasConsignaciones
                     Dim cohfieciente As String = detalles.Rows(contadoritem).Item("COHEFICIENTE")
                     cohfieciente = cohfieciente.Replace(".", "")
                     cohfieciente = cohfieciente.Replace(",", ".")
-                    ' Only the exact text "0" skips the price write.
-                    If precioVenta <> "0" Then
+                    ' The exact text "0" or an empty text skips the price write.
+                    If precioVenta <> "0" AndAlso precioVenta <> "" Then
                         sql = ""
                         ' Price = suggested price / COHEFICIENTE * cotizacion1 / item COTIZACION.
                         ' For example, 110 / 1.1 = 100, then 100 * 7000 / 1 = 700000. A zero
