@@ -214,7 +214,7 @@ Partial Public Class ComprasConsignaciones
             Try
                 ' Rolling back under the transaction's own name undoes all the work above.
                 myTrans.Rollback("EliminarCompras")
-            Catch exi As SqlException
+            Catch exi As Exception
                 If Not myTrans.Connection Is Nothing Then
                     Eliminarcopia = False
                 End If
