@@ -26,10 +26,9 @@ Public Class Chofer
         myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarChofer")
         cm.Connection = cnn
         cm.Transaction = myTrans
-        ' The new code is Maximo's result plus one; for example, 41 gives 42.
-        CodChofer = sentFuncion.Maximo("codChofer", "Choferes") + 1
-
         Try
+            ' The new code is Maximo's result plus one; for example, 41 gives 42.
+            CodChofer = sentFuncion.Maximo("codChofer", "Choferes") + 1
 
             sql = ""
             sql = "INSERT INTO Choferes (CODChofer, CodUsuario, CodEmpresa, NumChofer, DesChofer, CEDULA, DIRECCION, CODPROVEEDOR, FecGra) VALUES ( " & CodChofer & ",  " & CodUSU & ", " & CodEmpresa & ", @NumChofer, @DesChofer ,@Cedula,@Direccion, @CodProveedor, GETDATE())"
@@ -184,8 +183,11 @@ Public Class Chofer
         sql = "SELECT codChofer FROM Choferes WHERE CodEmpresa = " & Codigo_De_Empresa & " ORDER BY NumChofer"
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         DsRecorrerCodigo = ds
 
     End Function
@@ -201,8 +203,11 @@ Public Class Chofer
         sql = " SELECT RTRIM(C.NUMCHOFER) AS NUMCHOFER, RTRIM(C.DESCHOFER) AS DESCHOFER, ISNULL(RTRIM(CEDULA),'') AS CEDULA, ISNULL(RTRIM(C.DIRECCION),'') AS DIRECCION , C.CODPROVEEDOR AS CODPROVEEDOR , P.APELLIDO AS PROVEEDOR FROM CHOFERES C LEFT JOIN PROVEEDOR P ON C.CODPROVEEDOR= P.CODPROVEEDOR WHERE  C.CODCHOFER =  " & Codigo_De_Chofer & " "
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         DsRecorrerDescripcion = ds
 
     End Function
