@@ -138,7 +138,7 @@ Public Class Choferes
                   "WHERE CODCHOFER = " & codigo & " "
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
-            auditoria.InsertarTabla("Chofer", numcodigo, descripcion, 0, 0, 1, codUsuario, codEmpresa, cmd)
+            auditoria.InsertarTabla("Choferes", numcodigo, descripcion, 0, 0, 1, codUsuario, codEmpresa, cmd)
             myTrans.Commit()
             Return True
         Catch ex As Exception
@@ -190,6 +190,7 @@ Public Class Choferes
             Me.da = New SqlClient.SqlDataAdapter(cmd)
             Me.da.Fill(dtDescripcion)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
