@@ -349,14 +349,15 @@ Public Class Inventario
               "INNER JOIN PRODUCTOS P ON I.CODPRODUCTO = P.CODPRODUCTO " & _
               "WHERE I.CODINVENTARIO = " & codigoInventario & " " & _
               "ORDER BY LINEANUMERO"
-        ' Errors are caught and ignored, so a failed query returns the table without raising. Only
-        ' lines whose product exists in PRODUCTOS are returned, and a null COSTOPP reads as 0.
+        ' Errors are passed to the caller. Only lines whose product exists in PRODUCTOS are
+        ' returned, and a null COSTOPP reads as 0.
         Try
             cmd.Connection = sqlc
             cmd.CommandText = sql
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDetalle)
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -598,6 +599,7 @@ Public Class Inventario
         myTrans = sqlc.BeginTransaction(IsolationLevel.ReadCommitted, "CerrarInventario")
         cmd.Connection = sqlc
         cmd.Transaction = myTrans
+        Try
 
         Dim codigoMonedaLocal As Long
         Dim cotizacionDolar As String
@@ -605,8 +607,8 @@ Public Class Inventario
         Dim dtMoneda1 As New DataTable
 
         ' The local currency comes from MONEDA1 in the company configuration, and today's rates
-        ' come from the first row returned for it. These lookups sit before the Try, so an error
-        ' here, such as no rate row for today, reaches the caller as an exception rather than -1.
+        ' come from the first row returned for it. These lookups sit inside the Try, so an error
+        ' here, such as no rate row for today, rolls back and returns -1.
         codigoMonedaLocal = funcion.Validar_Tabla("MONEDA1", "CONFIGURACION", "CODEMPRESA", codigoEmpresa, codigoEmpresa)
         dtMoneda1 = funcion.Moneda_Cotizacion(codigoEmpresa, codigoMonedaLocal, Now.ToShortDateString).Tables("Table")
         cotizacionDolar = Convert.ToString(dtMoneda1.Rows(0).Item("Cotizacion1venta"))
@@ -621,7 +623,6 @@ Public Class Inventario
         ' When the count's currency differs from the product's, the line cost becomes ROUND(cost *
         ' COTIZACION1 / COTIZACION2, 2) before it is stored as ULTIMOCOSTO: 10 * 5000 / 1250 =
         ' 40.00.
-        Try
             ' A type 1 close zeroes only CANTIDAD here and leaves STOCKINICIAL as it is. A
             ' PRODUCTOSUCURSAL row created from a line starts with STOCKINICIAL 0.
             sql = ""
