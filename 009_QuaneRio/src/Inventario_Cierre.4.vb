@@ -47,6 +47,7 @@ Partial Public Class Inventario_Cierre
         cnn = New SqlConnection
         cmd2 = New SqlCommand
         cnn = ser.Abrir()
+        Dim cnnTrans As SqlConnection = cnn
         ' Every write goes through cmd2 on cnn under this transaction. The readers that drive the
         ' loops use cnn1, a separate connection outside the transaction, so they see only
         ' committed data.
@@ -436,6 +437,7 @@ Partial Public Class Inventario_Cierre
             Return 1
         Finally
             ser.Cerrar(cnn)
+            If Not cnnTrans Is cnn Then ser.Cerrar(cnnTrans)
         End Try
     End Function
 

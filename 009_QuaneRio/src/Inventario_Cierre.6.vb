@@ -13,6 +13,7 @@ Partial Public Class Inventario_Cierre
 
         cnn = New SqlConnection
         cnn = ser.Abrir()
+        Dim cnnTrans As SqlConnection = cnn
         Dim com As SqlClient.SqlCommand = cnn.CreateCommand
         ' Every write below goes through com on this transaction. Reads through cnn1 run on a
         ' second connection.
@@ -618,6 +619,7 @@ Partial Public Class Inventario_Cierre
         Finally
             ' Closes the main connection after either commit or rollback.
             ser.Cerrar(cnn)
+            If Not cnnTrans Is cnn Then ser.Cerrar(cnnTrans)
         End Try
     End Function
 

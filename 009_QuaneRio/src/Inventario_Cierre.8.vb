@@ -17,6 +17,7 @@ Partial Public Class Inventario_Cierre
         'Retorna 1 o cero  (Resultado)
         cnn = New SqlConnection
         cnn = ser.Abrir()
+        Dim cnnTrans As SqlConnection = cnn
 
         Dim cmd As SqlClient.SqlCommand = cnn.CreateCommand
         Dim FechaGrab As String
@@ -743,6 +744,7 @@ Partial Public Class Inventario_Cierre
         Finally
             ' cnn is closed on every exit from the Try, including the Return statements.
             ser.Cerrar(cnn)
+            If Not cnnTrans Is cnn Then ser.Cerrar(cnnTrans)
 
         End Try
 

@@ -13,6 +13,7 @@ ByVal DesdeFlia As String, ByVal HastaFlia As String, ByVal DesdeLinea As String
 ByVal DesdeTipo As String, ByVal HastaTipo As String, ByVal _Apertura As Long) As Long
         cnn = New SqlConnection
         cnn = ser.Abrir
+        Dim cnnTrans As SqlConnection = cnn
         Dim cmd As SqlCommand = cnn.CreateCommand()
         ' Every write goes through cmd and this transaction, so the commit at the end applies them
         ' together.
@@ -385,6 +386,7 @@ ByVal DesdeTipo As String, ByVal HastaTipo As String, ByVal _Apertura As Long) A
 
         Finally
             ser.Cerrar(cnn)
+            If Not cnnTrans Is cnn Then ser.Cerrar(cnnTrans)
         End Try
 
     End Function

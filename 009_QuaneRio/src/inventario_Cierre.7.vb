@@ -8,6 +8,7 @@ Partial Public Class Inventario_Cierre
 
         cnn = New SqlConnection
         cnn = ser.Abrir
+        Dim cnnTrans As SqlConnection = cnn
         'Variable para controlar la transacción
         Dim cmd As SqlCommand = cnn.CreateCommand
         Dim miTrans As SqlTransaction = Nothing
@@ -619,6 +620,7 @@ Partial Public Class Inventario_Cierre
             Return 1
         Finally
             ser.Cerrar(cnn)
+            If Not cnnTrans Is cnn Then ser.Cerrar(cnnTrans)
         End Try
 
     End Function
