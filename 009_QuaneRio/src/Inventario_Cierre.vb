@@ -228,7 +228,7 @@ Partial Public Class Inventario_Cierre
         ' Asignar transacción al objeto Command.
         cmd.Connection = cnn
         cmd.Transaction = myTrans
-        b = DateTime.Parse(Now, formato)
+        b = Now
         strFecha = b
         Try
             sql = ""
@@ -241,7 +241,7 @@ Partial Public Class Inventario_Cierre
                     & ", CODCOMPROBANTE = " & codigo_comprobante & ", NUMInventario = @NUMINVENTARIO" _
                     & ", FECHAInventario = @FECHAINVENTARIO, TIPOInventario = @TIPOINVENTARIO" _
                     & ", " _
-                    & "COTIZACION1 = @COTIZACION1, COTIZACION2 = @COTIZACION2, FECGRA = '" & strFecha & "' WHERE CODInventario = " & cod_Inventario & ""
+                    & "COTIZACION1 = @COTIZACION1, COTIZACION2 = @COTIZACION2, FECGRA = @FECGRA WHERE CODInventario = " & cod_Inventario & ""
             cmd.CommandText = sql
             cmd.Parameters.AddWithValue("@ESTADO", estado)
             cmd.Parameters.AddWithValue("@NUMINVENTARIO", If(numero_Inventario, ""))
@@ -249,6 +249,7 @@ Partial Public Class Inventario_Cierre
             cmd.Parameters.AddWithValue("@TIPOINVENTARIO", tipoInventario)
             cmd.Parameters.AddWithValue("@COTIZACION1", If(Reemplazar(cotizacion1, ",", "."), ""))
             cmd.Parameters.AddWithValue("@COTIZACION2", If(Reemplazar(cotizacion2, ",", "."), ""))
+            cmd.Parameters.AddWithValue("@FECGRA", b)
             cmd.ExecuteNonQuery()
             For i As Integer = 0 To detalles.Rows.Count - 1
                 cantidad = detalles.Rows(i).Item("Cantidad")
@@ -258,12 +259,13 @@ Partial Public Class Inventario_Cierre
                 costo = costo.Replace(".", "")
                 costo = costo.Replace(",", ".")
                 sql = ""
-                sql = "INSERT INTO InventarioDETALLE(CODPRODUCTO, CODInventario, CANTIDAD, COSTOPP, FECGRA) VALUES (@CODPRODUCTO, " & cod_Inventario & ", @CANTIDAD, @COSTO, '" & strFecha & "') "
+                sql = "INSERT INTO InventarioDETALLE(CODPRODUCTO, CODInventario, CANTIDAD, COSTOPP, FECGRA) VALUES (@CODPRODUCTO, " & cod_Inventario & ", @CANTIDAD, @COSTO, @FECGRA) "
                 cmd.CommandText = sql
                 cmd.Parameters.Clear()
                 cmd.Parameters.AddWithValue("@CODPRODUCTO", detalles.Rows(i).Item("Codproducto"))
                 cmd.Parameters.AddWithValue("@CANTIDAD", cantidad)
                 cmd.Parameters.AddWithValue("@COSTO", costo)
+                cmd.Parameters.AddWithValue("@FECGRA", b)
                 cmd.ExecuteNonQuery()
             Next
             '---Hacemos commit a la transacción
