@@ -31,7 +31,7 @@ Partial Public Class Inventario_Cierre
         ' those that do not use it.
         cmd2.Parameters.Add(New SqlParameter("@fecha", fecha & ""))
 
-        b = Date.Parse(Now, formato)
+        b = Now
         strFecha = CType(b, String)
 
         Try
@@ -272,7 +272,7 @@ Partial Public Class Inventario_Cierre
         cmd.Transaction = tr
         cmd.Parameters.Add(New SqlParameter("@fecha", fecha & ""))
 
-        b = Date.Parse(Now, formato)
+        b = Now
         strFecha = CType(b, String)
 
 

@@ -60,7 +60,7 @@ Partial Public Class Inventario_Cierre
         cmd2.Parameters.AddWithValue("@CODMONEDA", codmoneda)
         cmd2.Parameters.AddWithValue("@COTIZACION1", cotizacion1)
         cmd2.Parameters.AddWithValue("@COTIZACION2", cotizacion2)
-        b = DateTime.Parse(Now, formato)
+        b = Now
         ' strFecha is the literal used for FECGRA in AJUSTE and in new PRODUCTOSUCURSAL rows.
         ' Other inserts use GETDATE().
         strFecha = b

@@ -29,7 +29,7 @@ Partial Public Class Inventario_Cierre
         com.Parameters.Add(New SqlParameter("@pMenos", Menos & ""))
         com.Parameters.Add(New SqlParameter("@pCotizacion1", cotizacion1 & ""))
         com.Parameters.Add(New SqlParameter("@pCotizacion2", cotizacion2 & ""))
-        Dim fec As Date = Date.Parse(Now, formato)
+        Dim fec As Date = Now
         ' strFecha is written quoted into the FECGRA values of the vouchers and of new stock rows.
         strFecha = fec
         Try

@@ -41,7 +41,7 @@ Partial Public Class Inventario_Cierre
         cmd.Parameters.AddWithValue("@LOTE", "")
 
         Dim fec As Date
-        fec = Date.Parse(Now, formato)
+        fec = Now
         strFecha = CStr(fec)
         ' New rows get strFecha as FECGRA and updated rows get FechaGrab. Both are passed as
         ' quoted text, so SQL Server reads them with the session's date format.

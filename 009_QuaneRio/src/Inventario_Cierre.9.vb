@@ -33,7 +33,7 @@ ByVal DesdeTipo As String, ByVal HastaTipo As String, ByVal _Apertura As Long) A
         ' strFecha is written as FECGRA in every insert, so all rows of one close carry the same
         ' timestamp.
         Dim fechaHora As Date
-        fechaHora = Date.Parse(Now, formato)
+        fechaHora = Now
         strFecha = fechaHora
 
         Try

@@ -27,7 +27,7 @@ Partial Public Class Inventario_Cierre
         cmd.Parameters.AddWithValue("@MENOS", If(Menos, ""))
         cmd.Parameters.AddWithValue("@COTIZACION1", If(cotizacion1, ""))
         cmd.Parameters.AddWithValue("@COTIZACION2", If(cotizacion2, ""))
-        Dim FechaCosto As Date = DateTime.Parse(Now, formato)
+        Dim FechaCosto As Date = Now
         strFecha = FechaCosto
 
         Try
