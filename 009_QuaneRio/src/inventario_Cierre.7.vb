@@ -240,7 +240,7 @@ Partial Public Class Inventario_Cierre
                                         & "VALUES (@CODAJUSTEM, " & codmoneda & ", " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @CODCOMPROBANTE, @numero, @FECHA, @MENOS,0, @COTIZACION1, @COTIZACION2, 0, '" & strFecha & "') " & vbCrLf
                                         NumAju1 = NumAju1 & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @IPMAQUINA AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @CODCOMPROBANTE " & vbCrLf
                                         NumAju1 = NumAju1 & "INSERT INTO AJUSTEDETALLE(CODPRODUCTO, CODAJUSTE, CANTIDADAJUSTE, COSTOPROMEDIO, COSTOULTIMO, FECHAVCTO, LOTE, LINEANUMERO) " _
-                                        & "VALUES (" & reg21.Rows(n1).Item("CODPRODUCTO") & ", @CODAJUSTEM, " & Cant_Enc1_Fin - TotCantidadContada & ", " & CostoOP & ", " & CostoOP & ", '" & reg21.Rows(n1).Item("FECHAVCTO") & "', '" & reg21.Rows(n1).Item("LOTE") & "', " & numeroItem & ") "
+                                        & "VALUES (" & reg21.Rows(n1).Item("CODPRODUCTO") & ", @CODAJUSTEM, " & (CDec(reg24.Rows(n2).Item("CANTIDAD")) - TotCantidadContada).ToString(CultureInfo.InvariantCulture) & ", " & CostoOP & ", " & CostoOP & ", '" & reg21.Rows(n1).Item("FECHAVCTO") & "', '" & reg21.Rows(n1).Item("LOTE") & "', " & numeroItem & ") "
                                         NumAju1 = NumAju1 & "UPDATE AJUSTE SET TOTALCOSTOAJUSTE = TOTALCOSTOAJUSTE + " & CostoDiferenciaCierre & " WHERE CODAJUSTE = @CODAJUSTEM " & vbCrLf
                                     End If
                                     If NumAju2 <> "" Then
@@ -286,7 +286,7 @@ Partial Public Class Inventario_Cierre
                                         & "VALUES (@CODAJUSTE, " & codmoneda & ", " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @CODCOMPROBANTE, @numero, @FECHA, @MAS, 1, @COTIZACION1, @COTIZACION2, 0, '" & strFecha & "') " & vbCrLf
                                         NumAju2 = NumAju2 & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @IPMAQUINA AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @CODCOMPROBANTE " & vbCrLf
                                         NumAju2 = NumAju2 & "INSERT INTO AJUSTEDETALLE(CODPRODUCTO, CODAJUSTE, CANTIDADAJUSTE, COSTOPROMEDIO, COSTOULTIMO, LINEANUMERO) " _
-                                        & "VALUES (" & reg21.Rows(n1).Item("CODPRODUCTO") & ", @CODAJUSTE, " & TotCantidadContada - Cant_Enc1_Fin & ", " & CostoOP & ", " & CostoOP & ", " & numeroItem & ") "
+                                        & "VALUES (" & reg21.Rows(n1).Item("CODPRODUCTO") & ", @CODAJUSTE, " & (TotCantidadContada - CDec(regPS.Rows(n2).Item("CANTIDAD"))).ToString(CultureInfo.InvariantCulture) & ", " & CostoOP & ", " & CostoOP & ", " & numeroItem & ") "
                                         NumAju2 = NumAju2 & "UPDATE AJUSTE SET TOTALCOSTOAJUSTE = TOTALCOSTOAJUSTE + " & CostoDiferenciaCierre & " WHERE CODAJUSTE = @CODAJUSTE " & vbCrLf
                                     End If
                                     If regPS.Rows(n2).Item("CANTIDAD") > TotCantidadContada Then
@@ -302,7 +302,7 @@ Partial Public Class Inventario_Cierre
                                         & "VALUES (@CODAJUSTEM, " & codmoneda & ", " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @CODCOMPROBANTE, @numero, @FECHA, @MENOS,0, @COTIZACION1, @COTIZACION2, 0, '" & strFecha & "') " & vbCrLf
                                         NumAju1 = NumAju1 & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @IPMAQUINA AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @CODCOMPROBANTE " & vbCrLf
                                         NumAju1 = NumAju1 & "INSERT INTO AJUSTEDETALLE(CODPRODUCTO, CODAJUSTE, CANTIDADAJUSTE, COSTOPROMEDIO, COSTOULTIMO, LINEANUMERO) " _
-                                        & "VALUES (" & reg21.Rows(n1).Item("CODPRODUCTO") & ", @CODAJUSTEM, " & Cant_Enc1_Fin - TotCantidadContada & ", " & CostoOP & ", " & CostoOP & ", " & numeroItem & ") "
+                                        & "VALUES (" & reg21.Rows(n1).Item("CODPRODUCTO") & ", @CODAJUSTEM, " & (CDec(regPS.Rows(n2).Item("CANTIDAD")) - TotCantidadContada).ToString(CultureInfo.InvariantCulture) & ", " & CostoOP & ", " & CostoOP & ", " & numeroItem & ") "
                                         NumAju1 = NumAju1 & "UPDATE AJUSTE SET TOTALCOSTOAJUSTE = TOTALCOSTOAJUSTE + " & CostoDiferenciaCierre & " WHERE CODAJUSTE = @CODAJUSTEM " & vbCrLf
                                     End If
                                     If NumAju2 <> "" Then
@@ -387,7 +387,7 @@ Partial Public Class Inventario_Cierre
                             & "VALUES (@CODAJUSTE, " & codmoneda & ", " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @CODCOMPROBANTE, @numero, @FECHA, @MAS, 1, @COTIZACION1, @COTIZACION2, 0, '" & strFecha & "') " & vbCrLf
                             NumAju2 = NumAju2 & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @IPMAQUINA AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @CODCOMPROBANTE " & vbCrLf
                             NumAju2 = NumAju2 & "INSERT INTO AJUSTEDETALLE(CODPRODUCTO, CODAJUSTE, CANTIDADAJUSTE, COSTOPROMEDIO, COSTOULTIMO, FECHAVCTO, LOTE, LINEANUMERO) " _
-                            & "VALUES (" & reg21.Rows(n1).Item("CODPRODUCTO") & ", @CODAJUSTE, " & TotalCantContada - Cant_Enc1_Fin & ", " & CostoOP & ", " & CostoOP & ", '" & reg21.Rows(n1).Item("FECHAVCTO") & "', '" & reg21.Rows(n1).Item("LOTE") & "', " & numeroItem & ") "
+                            & "VALUES (" & reg21.Rows(n1).Item("CODPRODUCTO") & ", @CODAJUSTE, " & (TotalCantContada - CDec(reg24.Rows(n2).Item("CANTIDAD"))).ToString(CultureInfo.InvariantCulture) & ", " & CostoOP & ", " & CostoOP & ", '" & reg21.Rows(n1).Item("FECHAVCTO") & "', '" & reg21.Rows(n1).Item("LOTE") & "', " & numeroItem & ") "
                             NumAju2 = NumAju2 & "UPDATE AJUSTE SET TOTALCOSTOAJUSTE = TOTALCOSTOAJUSTE + " & CostoDiferenciaCierre & " WHERE CODAJUSTE = @CODAJUSTE " & vbCrLf
                         End If
                         If reg24.Rows(n2).Item("CANTIDAD") > TotalCantContada Then
@@ -403,7 +403,7 @@ Partial Public Class Inventario_Cierre
                             & "VALUES (@CODAJUSTEM, " & codmoneda & ", " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @CODCOMPROBANTE, @numero, @FECHA, @MENOS,0, @COTIZACION1, @COTIZACION2, 0, '" & strFecha & "') " & vbCrLf
                             NumAju1 = NumAju1 & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @IPMAQUINA AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @CODCOMPROBANTE " & vbCrLf
                             NumAju1 = NumAju1 & "INSERT INTO AJUSTEDETALLE(CODPRODUCTO, CODAJUSTE, CANTIDADAJUSTE, COSTOPROMEDIO, COSTOULTIMO, FECHAVCTO, LOTE, LINEANUMERO) " _
-                            & "VALUES (" & reg21.Rows(n1).Item("CODPRODUCTO") & ", @CODAJUSTEM, " & Cant_Enc1_Fin - TotalCantContada & ", " & CostoOP & ", " & CostoOP & ", '" & reg21.Rows(n1).Item("FECHAVCTO") & "', '" & reg21.Rows(n1).Item("LOTE") & "', " & numeroItem & ") "
+                            & "VALUES (" & reg21.Rows(n1).Item("CODPRODUCTO") & ", @CODAJUSTEM, " & (CDec(reg24.Rows(n2).Item("CANTIDAD")) - TotalCantContada).ToString(CultureInfo.InvariantCulture) & ", " & CostoOP & ", " & CostoOP & ", '" & reg21.Rows(n1).Item("FECHAVCTO") & "', '" & reg21.Rows(n1).Item("LOTE") & "', " & numeroItem & ") "
                             NumAju1 = NumAju1 & "UPDATE AJUSTE SET TOTALCOSTOAJUSTE = TOTALCOSTOAJUSTE + " & CostoDiferenciaCierre & " WHERE CODAJUSTE = @CODAJUSTEM " & vbCrLf
                         End If
 
