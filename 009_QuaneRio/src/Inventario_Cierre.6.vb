@@ -359,7 +359,7 @@ Partial Public Class Inventario_Cierre
                                                             codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @pCodComprobante, @numero, @pFecha, @pMas, 1, @pCotizacion1, @pCotizacion2, 0, '" & strFecha & "') " & vbCrLf
                                         sqlAjustePositivo = sqlAjustePositivo & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @pIpMaquina AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @pCodComprobante " & vbCrLf
                                         sqlAjustePositivo = sqlAjustePositivo & "INSERT INTO AJUSTEDETALLE(CODPRODUCTO, CODAJUSTE, CANTIDADAJUSTE, COSTOPROMEDIO, COSTOULTIMO, LINEANUMERO) VALUES " & "(" & dt.Rows(a).Item("CODPRODUCTO") & ", @CODAJUSTE, " & Cantidad6 & ", " & CostoOpal & ", " & CostoOpal & ", " & cantidad & ") "
-                                        sqlAjustePositivo = sqlAjustePositivo & "UPDATE AJUSTE SET TOTALCOSTOAJUSTE = TOTALCOSTOAJUSTE + " & Absoluto2 & " WHERE CODAJUSTE = @CODAJUSTE " & vbCrLf
+                                        sqlAjustePositivo = sqlAjustePositivo & "UPDATE AJUSTE SET TOTALCOSTOAJUSTE = TOTALCOSTOAJUSTE + ABS(" & Cantidad6 & " * " & CostoOpal & ") WHERE CODAJUSTE = @CODAJUSTE " & vbCrLf
                                     End If
                                     If dt1.Rows(i5).Item("CANTIDAD") < 0 Then
                                         Cantidad6 = dt1.Rows(i5).Item("CANTIDAD")
@@ -375,7 +375,7 @@ Partial Public Class Inventario_Cierre
                                                             codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @pCodComprobante, @numero, @pFecha, @pMenos,0, @pCotizacion1, @pCotizacion2, 0, '" & strFecha & "') " & vbCrLf
                                         sqlAjusteNegativo = sqlAjusteNegativo & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @pIpMaquina AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @pCodComprobante " & vbCrLf
                                         sqlAjusteNegativo = sqlAjusteNegativo & "INSERT INTO AJUSTEDETALLE(CODPRODUCTO, CODAJUSTE, CANTIDADAJUSTE, COSTOPROMEDIO, COSTOULTIMO, LINEANUMERO) VALUES " & "(" & dt.Rows(a).Item("CODPRODUCTO") & ", @CODAJUSTEM, " & Cantidad6 & ", " & CostoOpal & ", " & CostoOpal & ", " & cantidad & ") "
-                                        sqlAjusteNegativo = sqlAjusteNegativo & "UPDATE AJUSTE SET TOTALCOSTOAJUSTE = TOTALCOSTOAJUSTE + " & Absoluto2 & " WHERE CODAJUSTE = @CODAJUSTEM " & vbCrLf
+                                        sqlAjusteNegativo = sqlAjusteNegativo & "UPDATE AJUSTE SET TOTALCOSTOAJUSTE = TOTALCOSTOAJUSTE + ABS(" & Cantidad6 & " * " & CostoOpal & ") WHERE CODAJUSTE = @CODAJUSTEM " & vbCrLf
                                     End If
 
                                     If sqlAjustePositivo <> "" Then
