@@ -183,8 +183,8 @@ Partial Public Class Inventario_Cierre
                             sql = "DECLARE @NUMERO NUMERIC(9), " & vbCrLf & _
                                     "@codAjuste NUMERIC(9) " & vbCrLf & _
                                     "SET @codAjuste = (SELECT ISNULL(MAX(codAjuste),0)+1 FROM ajuste) " & vbCrLf & _
-                                    " SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " & _
-                                    "WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & Sucursal & " AND D.IP = '" & codigo_ip & "' AND D.CODCOMPROBANTE = " & codigo_comprobante & ") " & vbCrLf & _
+                                    " SET @NUMERO = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " & _
+                                    "WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & Sucursal & " AND D.IP = '" & codigo_ip & "' AND D.CODCOMPROBANTE = " & codigo_comprobante & "), 1) " & vbCrLf & _
                                     " INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) " & _
                                     " VALUES (@codAjuste, @CODMONEDA, " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", " & codigo_comprobante & ", @numero, @FECHA, " & conceptomas & ", 1, @COTIZACION1, @COTIZACION2,  0, '" & strFecha & "') " & vbCrLf & _
                                     "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = '" & codigo_ip & "' AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & Sucursal & " AND CODCOMPROBANTE = " & codigo_comprobante & "SELECT @codajuste AS CODIGO "
@@ -292,8 +292,8 @@ Partial Public Class Inventario_Cierre
                             sql = "DECLARE @NUMERO NUMERIC(9), " & vbCrLf & _
                             "@codAjuste NUMERIC(9) " & vbCrLf & _
                             "SET @codAjuste = (SELECT ISNULL(MAX(codAjuste),0)+1 FROM ajuste) " & vbCrLf & _
-                            " SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " & _
-                            "WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & Sucursal & " AND D.IP = '" & codigo_ip & "' AND D.CODCOMPROBANTE = " & codigo_comprobante & ") " & vbCrLf & _
+                            " SET @NUMERO = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " & _
+                            "WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & Sucursal & " AND D.IP = '" & codigo_ip & "' AND D.CODCOMPROBANTE = " & codigo_comprobante & "), 1) " & vbCrLf & _
                             " INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) " & _
                             " VALUES (@codAjuste, @CODMONEDA, " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", " & codigo_comprobante & ", @numero, @FECHA, " & conceptomenos & ", 0, @COTIZACION1, @COTIZACION2,  0, '" & strFecha & "') " & vbCrLf & _
                             "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = '" & codigo_ip & "' AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & Sucursal & " AND CODCOMPROBANTE = " & codigo_comprobante & "SELECT @codajuste AS CODIGO "

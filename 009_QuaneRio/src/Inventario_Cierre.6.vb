@@ -279,9 +279,9 @@ Partial Public Class Inventario_Cierre
                                         ' Cantidad6 is the adjusted quantity.
                                         sqlAjustePositivo = "DECLARE @NUMERO NUMERIC(9), @CODAJUSTE NUMERIC(9) " & vbCrLf & _
                                                             "SET @CODAJUSTE = (SELECT ISNULL(MAX(CODAJUSTE),0)+1 FROM AJUSTE) " & vbCrLf & _
-                                                            "SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & _
+                                                            "SET @NUMERO = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & _
                                                             " AND D.IP = @pIpMaquina AND D.CODCOMPROBANTE = @pCodComprobante" & _
-                                                            ") " & vbCrLf & _
+                                                            "), 1) " & vbCrLf & _
                                                             "INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) VALUES (@CODAJUSTE, " & codmoneda & ", " & _
                                                             codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @pCodComprobante, @numero, @pFecha, @pMas, 1, @pCotizacion1, @pCotizacion2, 0, '" & strFecha & "') " & vbCrLf
                                         sqlAjustePositivo = sqlAjustePositivo & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @pIpMaquina AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @pCodComprobante " & vbCrLf
@@ -299,9 +299,9 @@ Partial Public Class Inventario_Cierre
                                         ' so this batch can declare @NUMERO again.
                                         sqlAjusteNegativo = "DECLARE @NUMERO NUMERIC(9), @CODAJUSTEM NUMERIC(9) " & vbCrLf & _
                                                             "SET @CODAJUSTEM = (SELECT ISNULL(MAX(CODAJUSTE),0)+1 FROM AJUSTE) " & vbCrLf & _
-                                                            "SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & _
+                                                            "SET @NUMERO = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & _
                                                             " AND D.IP = @pIpMaquina AND D.CODCOMPROBANTE = @pCodComprobante" & _
-                                                            ") " & vbCrLf & _
+                                                            "), 1) " & vbCrLf & _
                                                             "INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) VALUES (@CODAJUSTEM, " & codmoneda & ", " & _
                                                             codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @pCodComprobante, @numero, @pFecha, @pMenos,0, @pCotizacion1, @pCotizacion2, 0, '" & strFecha & "') " & vbCrLf
                                         sqlAjusteNegativo = sqlAjusteNegativo & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @pIpMaquina AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @pCodComprobante " & vbCrLf
@@ -352,9 +352,9 @@ Partial Public Class Inventario_Cierre
                                         sqlAjustePositivo = ""
                                         sqlAjustePositivo = "DECLARE @NUMERO NUMERIC(9), @CODAJUSTE NUMERIC(9) " & vbCrLf & _
                                                             "SET @CODAJUSTE = (SELECT ISNULL(MAX(CODAJUSTE),0)+1 FROM AJUSTE) " & vbCrLf & _
-                                                            "SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & _
+                                                            "SET @NUMERO = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & _
                                                             " AND D.IP = @pIpMaquina AND D.CODCOMPROBANTE = @pCodComprobante" & _
-                                                            ") " & vbCrLf & _
+                                                            "), 1) " & vbCrLf & _
                                                             "INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) VALUES (@CODAJUSTE, " & codmoneda & ", " & _
                                                             codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @pCodComprobante, @numero, @pFecha, @pMas, 1, @pCotizacion1, @pCotizacion2, 0, '" & strFecha & "') " & vbCrLf
                                         sqlAjustePositivo = sqlAjustePositivo & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @pIpMaquina AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @pCodComprobante " & vbCrLf
@@ -368,9 +368,9 @@ Partial Public Class Inventario_Cierre
                                         sqlAjusteNegativo = ""
                                         sqlAjusteNegativo = "DECLARE @NUMERO NUMERIC(9), @CODAJUSTEM NUMERIC(9) " & vbCrLf & _
                                                             "SET @CODAJUSTEM = (SELECT ISNULL(MAX(CODAJUSTE),0)+1 FROM AJUSTE) " & vbCrLf & _
-                                                            "SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & _
+                                                            "SET @NUMERO = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & _
                                                             " AND D.IP = @pIpMaquina AND D.CODCOMPROBANTE = @pCodComprobante" & _
-                                                            ") " & vbCrLf & _
+                                                            "), 1) " & vbCrLf & _
                                                             "INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) VALUES (@CODAJUSTEM, " & codmoneda & ", " & _
                                                             codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @pCodComprobante, @numero, @pFecha, @pMenos,0, @pCotizacion1, @pCotizacion2, 0, '" & strFecha & "') " & vbCrLf
                                         sqlAjusteNegativo = sqlAjusteNegativo & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @pIpMaquina AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @pCodComprobante " & vbCrLf

@@ -661,12 +661,11 @@ Partial Public Class Inventario_Cierre
 
                         ' Each counted row gets its own AJUSTE. @CODAJUSTE is MAX+1 over AJUSTE,
                         ' and @NUMERO is the next number in DETPC for this company, branch,
-                        ' machine IP and voucher. If no DETPC row matches, the subquery returns no
-                        ' row and @NUMERO is NULL; ISNULL only covers a matching row whose ULTIMO
-                        ' is NULL.
+                        ' machine IP and voucher, or 1 when no DETPC row matches or its ULTIMO is
+                        ' NULL.
                         sqlAjuste = "DECLARE @NUMERO NUMERIC(9), @CODAJUSTE NUMERIC(9) " & vbCrLf & _
                         "SET @CODAJUSTE = (SELECT ISNULL(MAX(CODAJUSTE),0)+1 FROM AJUSTE) " & vbCrLf & _
-                        "SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & " AND D.IP = @IPMAQUINA AND D.CODCOMPROBANTE = @CODCOMPROBANTE) " & vbCrLf & _
+                        "SET @NUMERO = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & " AND D.IP = @IPMAQUINA AND D.CODCOMPROBANTE = @CODCOMPROBANTE), 1) " & vbCrLf & _
                         "INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) VALUES (@CODAJUSTE, " & codmoneda & ", " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @CODCOMPROBANTE, @numero, @FECHA, " & If(CostosDif < 0, "@MENOS, 0", "@MAS, 1") & ", @COTIZACION1, @COTIZACION2, 0, '" & strFecha & "') " & vbCrLf
                         ' ULTIMO advances in the same batch as the header insert, so the next
                         ' row's adjustment takes the following number.

@@ -219,7 +219,7 @@ Partial Public Class Inventario_Cierre
                                         NumAju2 = ""
                                         NumAju2 = "DECLARE @NUMERO NUMERIC(9), @CODAJUSTE NUMERIC(9) " & vbCrLf _
                                         & "SET @CODAJUSTE = (SELECT ISNULL(MAX(CODAJUSTE),0)+1 FROM AJUSTE) " & vbCrLf _
-                                        & "SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & " AND D.IP = @IPMAQUINA AND D.CODCOMPROBANTE = @CODCOMPROBANTE) " & vbCrLf _
+                                        & "SET @NUMERO = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & " AND D.IP = @IPMAQUINA AND D.CODCOMPROBANTE = @CODCOMPROBANTE), 1) " & vbCrLf _
                                         & "INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) " _
                                         & "VALUES (@CODAJUSTE, " & codmoneda & ", " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @CODCOMPROBANTE, @numero, @FECHA, @MAS, 1, @COTIZACION1, @COTIZACION2, 0, '" & strFecha & "') " & vbCrLf
                                         NumAju2 = NumAju2 & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @IPMAQUINA AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @CODCOMPROBANTE " & vbCrLf
@@ -235,7 +235,7 @@ Partial Public Class Inventario_Cierre
                                         NumAju1 = ""
                                         NumAju1 = "DECLARE @NUMERO NUMERIC(9), @CODAJUSTEM NUMERIC(9) " & vbCrLf _
                                         & "SET @CODAJUSTEM = (SELECT ISNULL(MAX(CODAJUSTE),0)+1 FROM AJUSTE) " & vbCrLf _
-                                        & "SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & " AND D.IP = @IPMAQUINA AND D.CODCOMPROBANTE = @CODCOMPROBANTE) " & vbCrLf _
+                                        & "SET @NUMERO = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & " AND D.IP = @IPMAQUINA AND D.CODCOMPROBANTE = @CODCOMPROBANTE), 1) " & vbCrLf _
                                         & "INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) " _
                                         & "VALUES (@CODAJUSTEM, " & codmoneda & ", " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @CODCOMPROBANTE, @numero, @FECHA, @MENOS,0, @COTIZACION1, @COTIZACION2, 0, '" & strFecha & "') " & vbCrLf
                                         NumAju1 = NumAju1 & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @IPMAQUINA AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @CODCOMPROBANTE " & vbCrLf
@@ -281,7 +281,7 @@ Partial Public Class Inventario_Cierre
                                         NumAju2 = ""
                                         NumAju2 = "DECLARE @NUMERO NUMERIC(9), @CODAJUSTE NUMERIC(9) " & vbCrLf _
                                         & "SET @CODAJUSTE = (SELECT ISNULL(MAX(CODAJUSTE),0)+1 FROM AJUSTE) " & vbCrLf _
-                                        & "SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & " AND D.IP = @IPMAQUINA AND D.CODCOMPROBANTE = @CODCOMPROBANTE) " & vbCrLf _
+                                        & "SET @NUMERO = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & " AND D.IP = @IPMAQUINA AND D.CODCOMPROBANTE = @CODCOMPROBANTE), 1) " & vbCrLf _
                                         & "INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) " _
                                         & "VALUES (@CODAJUSTE, " & codmoneda & ", " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @CODCOMPROBANTE, @numero, @FECHA, @MAS, 1, @COTIZACION1, @COTIZACION2, 0, '" & strFecha & "') " & vbCrLf
                                         NumAju2 = NumAju2 & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @IPMAQUINA AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @CODCOMPROBANTE " & vbCrLf
@@ -297,7 +297,7 @@ Partial Public Class Inventario_Cierre
                                         NumAju1 = ""
                                         NumAju1 = "DECLARE @NUMERO NUMERIC(9), @CODAJUSTEM NUMERIC(9) " & vbCrLf _
                                         & "SET @CODAJUSTEM = (SELECT ISNULL(MAX(CODAJUSTE),0)+1 FROM AJUSTE) " & vbCrLf _
-                                        & "SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & " AND D.IP = @IPMAQUINA AND D.CODCOMPROBANTE = @CODCOMPROBANTE) " & vbCrLf _
+                                        & "SET @NUMERO = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & " AND D.IP = @IPMAQUINA AND D.CODCOMPROBANTE = @CODCOMPROBANTE), 1) " & vbCrLf _
                                         & "INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) " _
                                         & "VALUES (@CODAJUSTEM, " & codmoneda & ", " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @CODCOMPROBANTE, @numero, @FECHA, @MENOS,0, @COTIZACION1, @COTIZACION2, 0, '" & strFecha & "') " & vbCrLf
                                         NumAju1 = NumAju1 & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @IPMAQUINA AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @CODCOMPROBANTE " & vbCrLf
@@ -382,7 +382,7 @@ Partial Public Class Inventario_Cierre
                             NumAju2 = ""
                             NumAju2 = "DECLARE @NUMERO NUMERIC(9), @CODAJUSTE NUMERIC(9) " & vbCrLf _
                             & "SET @CODAJUSTE = (SELECT ISNULL(MAX(CODAJUSTE),0)+1 FROM AJUSTE) " & vbCrLf _
-                            & "SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & " AND D.IP = @IPMAQUINA AND D.CODCOMPROBANTE = @CODCOMPROBANTE) " & vbCrLf _
+                            & "SET @NUMERO = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & " AND D.IP = @IPMAQUINA AND D.CODCOMPROBANTE = @CODCOMPROBANTE), 1) " & vbCrLf _
                             & "INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) " _
                             & "VALUES (@CODAJUSTE, " & codmoneda & ", " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @CODCOMPROBANTE, @numero, @FECHA, @MAS, 1, @COTIZACION1, @COTIZACION2, 0, '" & strFecha & "') " & vbCrLf
                             NumAju2 = NumAju2 & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @IPMAQUINA AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @CODCOMPROBANTE " & vbCrLf
@@ -398,7 +398,7 @@ Partial Public Class Inventario_Cierre
                             NumAju1 = ""
                             NumAju1 = "DECLARE @NUMERO NUMERIC(9), @CODAJUSTEM NUMERIC(9) " & vbCrLf _
                             & "SET @CODAJUSTEM = (SELECT ISNULL(MAX(CODAJUSTE),0)+1 FROM AJUSTE) " & vbCrLf _
-                            & "SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & " AND D.IP = @IPMAQUINA AND D.CODCOMPROBANTE = @CODCOMPROBANTE) " & vbCrLf _
+                            & "SET @NUMERO = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & " AND D.IP = @IPMAQUINA AND D.CODCOMPROBANTE = @CODCOMPROBANTE), 1) " & vbCrLf _
                             & "INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) " _
                             & "VALUES (@CODAJUSTEM, " & codmoneda & ", " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", @CODCOMPROBANTE, @numero, @FECHA, @MENOS,0, @COTIZACION1, @COTIZACION2, 0, '" & strFecha & "') " & vbCrLf
                             NumAju1 = NumAju1 & "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @IPMAQUINA AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = @CODCOMPROBANTE " & vbCrLf
