@@ -92,7 +92,12 @@ Public Class Usuario
         b = DateTime.Parse(Now(), formato)
         strFecha = CStr(b)
         Dim myTrans As SqlClient.SqlTransaction
-        myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "EliminarUsuario")
+        Try
+            myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "EliminarUsuario")
+        Catch
+            ser.Cerrar(cnn)
+            Throw
+        End Try
         cmd.Connection = cnn
         cmd.Transaction = myTrans
         Try
@@ -137,7 +142,12 @@ Public Class Usuario
         b = DateTime.Parse(Now(), formato)
         strFecha = CStr(b)
         Dim myTrans As SqlClient.SqlTransaction
-        myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "ModificarUsuario")
+        Try
+            myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "ModificarUsuario")
+        Catch
+            ser.Cerrar(cnn)
+            Throw
+        End Try
         cmd.Connection = cnn
         cmd.Transaction = myTrans
         Try
@@ -403,7 +413,12 @@ Public Class Usuario
         b = DateTime.Parse(Now(), formato)
         strFecha = CStr(b)
         Dim myTrans As SqlClient.SqlTransaction
-        myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarModuloUsuario")
+        Try
+            myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarModuloUsuario")
+        Catch
+            ser.Cerrar(cnn)
+            Throw
+        End Try
         cmd.Connection = cnn
         cmd.Transaction = myTrans
         Try
@@ -445,7 +460,12 @@ Public Class Usuario
         b = DateTime.Parse(Now(), formato)
         strFecha = CStr(b)
         Dim myTrans As SqlClient.SqlTransaction
-        myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "UpdateModuloUsuario")
+        Try
+            myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "UpdateModuloUsuario")
+        Catch
+            ser.Cerrar(cnn)
+            Throw
+        End Try
         cmd.Connection = cnn
         cmd.Transaction = myTrans
         Try
@@ -499,6 +519,9 @@ Public Class Usuario
                 dr.Close()
                 ser.Cerrar(cnn)
             End Try
+        Catch
+            ser.Cerrar(cnn)
+            Throw
         Finally
 
         End Try
@@ -526,6 +549,9 @@ Public Class Usuario
                 dr.Close()
                 ser.Cerrar(cnn)
             End Try
+        Catch
+            ser.Cerrar(cnn)
+            Throw
         Finally
 
         End Try
@@ -538,8 +564,13 @@ Public Class Usuario
         Dim cmd As SqlClient.SqlCommand = cnn.CreateCommand
         Dim myTrans As SqlClient.SqlTransaction
         Dim tempModulo As Long
-        tempModulo = sentFuncion.MaximoMas1("CODMODULO", "MODULOS", cnn)
-        myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarModulos")
+        Try
+            tempModulo = sentFuncion.MaximoMas1("CODMODULO", "MODULOS", cnn)
+            myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarModulos")
+        Catch
+            ser.Cerrar(cnn)
+            Throw
+        End Try
         cmd.Connection = cnn
         cmd.Transaction = myTrans
         Try
