@@ -724,7 +724,7 @@ Public Class Canjes
         Catch ex As Exception
             ProductoSucursalVencimiento = 0.0
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
     End Function
