@@ -621,10 +621,9 @@ Partial Public Class ComprasConsignaciones
                         ' Price = suggested price / COHEFICIENTE * cotizacion1 / item COTIZACION.
                         ' For example, 110 / 1.1 = 100, then 100 * 7000 / 1 = 700000. A zero
                         ' coefficient or zero item rate makes SQL Server raise a divide-by-zero
-                        ' error, which aborts the whole save. An existing price is rounded to 5
-                        ' decimals and a new one to canDecimales. A new price takes the product's
-                        ' currency and the priority whose ORDEN is '1', or NULL when there is
-                        ' none.
+                        ' error, which aborts the whole save. Prices are rounded to canDecimales.
+                        ' A new price takes the product's currency and the priority whose ORDEN
+                        ' is '1', or NULL when there is none.
                         sql = "DECLARE @CODTIPOCLIENTE AS NUMERIC(9), @CODSUCURSAL AS NUMERIC(9), @CODPRODUCTO AS NUMERIC(9), " & _
                         "@CODUSUARIO AS NUMERIC(9), @CODEMPRESA AS NUMERIC(9), @MONEDAPRODUCTO AS NUMERIC(9), @PRECIOVENTA AS NUMERIC(18,5), " & _
                         "@COTIZACION AS NUMERIC(18,5) " & _
@@ -642,7 +641,7 @@ Partial Public Class ComprasConsignaciones
                         "		AND CODPRODUCTO = @CODPRODUCTO " & _
                         "		AND CODEMPRESA = @CODEMPRESA) " & _
                         "	BEGIN " & _
-                        "		UPDATE PRECIO SET PRECIOVENTA = ROUND(@PRECIOVENTA * " & cotizacion1 & " / @COTIZACION, 5) " & _
+                        "		UPDATE PRECIO SET PRECIOVENTA = ROUND(@PRECIOVENTA * " & cotizacion1 & " / @COTIZACION, " & canDecimales & ") " & _
                         "		WHERE CODTIPOCLIENTE = @CODTIPOCLIENTE " & _
                         "		AND CODSUCURSAL = @CODSUCURSAL " & _
                         "		AND CODPRODUCTO = @CODPRODUCTO " & _
