@@ -411,7 +411,7 @@ Partial Public Class ComprasConsignaciones
                     cotihebe = detalles.Rows(dt).Item("COHEFICIENTE")
                     cotihebe = cotihebe.Replace(".", "")
                     cotihebe = cotihebe.Replace(",", ".")
-                    If ppventa <> "0" Then
+                    If ppventa <> "0" AndAlso ppventa <> "" Then
                         sql = ""
                         sql = "DECLARE @CODTIPOCLIENTE AS NUMERIC(9), @CODSUCURSAL AS NUMERIC(9), @CODPRODUCTO AS NUMERIC(9), @CODUSUARIO AS NUMERIC(9), @CODEMPRESA AS NUMERIC(9), @MONEDAPRODUCTO AS NUMERIC(9), @PRECIOVENTA AS NUMERIC(18,5), @COTIZACION AS NUMERIC(18,5) " & _
                                 "SET @CODTIPOCLIENTE = " & detPorcentajePrecio.Rows(prec).Item("CODTIPOCLIENTE") & " " & _
