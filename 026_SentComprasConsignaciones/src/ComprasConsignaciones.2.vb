@@ -465,7 +465,7 @@ Partial Public Class ComprasConsignaciones
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("InsertarCompra")
-            Catch exRollback As SqlException
+            Catch exRollback As Exception
                 MsgBox(exRollback.ToString)
                 If myTrans.Connection IsNot Nothing Then
                     Return Nothing

@@ -150,10 +150,10 @@ Partial Public Class ComprasConsignaciones
         Catch ex As Exception
             MsgBox(ex.ToString)
             Try
-                ' Any earlier failure undoes every delete. If the rollback itself throws a
-                ' SqlException, the method still returns False.
+                ' Any earlier failure undoes every delete. If the rollback itself throws,
+                ' the method still returns False.
                 myTrans.Rollback("EliminarCompras")
-            Catch exep As SqlException
+            Catch exep As Exception
                 If myTrans.Connection IsNot Nothing Then
                     Return False
                 End If

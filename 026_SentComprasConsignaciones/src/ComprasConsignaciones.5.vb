@@ -182,7 +182,7 @@ Partial Public Class ComprasConsignaciones
             Try
                 ' The name must match the one given to BeginTransaction.
                 myTrans.Rollback("Producción")
-            Catch ex2 As SqlException
+            Catch ex2 As Exception
                 MsgBox(ex2.ToString)
                 If myTrans.Connection IsNot Nothing Then
                     Produccion = False

@@ -755,7 +755,7 @@ Partial Public Class ComprasConsignaciones
                 ' The name must match the one given to BeginTransaction.
                 myTrans.Rollback("InsertarCompra")
 
-            Catch ex2 As SqlException
+            Catch ex2 As Exception
                 MsgBox(ex2.ToString)
 
                 If myTrans.Connection Is Nothing Then
