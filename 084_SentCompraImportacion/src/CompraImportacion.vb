@@ -444,7 +444,7 @@ Public Class CompraImportacion
                     ' When the debit type prints cheques, the chequebook's last number is set to
                     ' the number actually chosen by the search above, not the typed one.
                     If cheque_imprime = 1 Then
-                        sql = sql & "UPDATE CHEQUERA SET ULTIMONUMERO =  @NUMEROCOMPROBANTE WHERE CODTIPOCHEQUE = " & LiteralNumerico(detCheque.Rows(i).Item("CODTIPODEBITO")) & " AND CODEMPRESA = " & codigo_empresa & " " & _
+                        sql = sql & "UPDATE CHEQUERA SET ULTIMONUMERO =  @NUMEROCOMPROBANTE WHERE CODTIPOCHEQUE = " & LiteralNumerico(detCheque.Rows(i).Item("CODTIPOCHEQUE")) & " AND CODEMPRESA = " & codigo_empresa & " " & _
                                       "AND NUMCUENTA = @P_CUENTA AND CODBANCO = " & LiteralNumerico(detCheque.Rows(i).Item("CODBANCO")) & ""
                     End If
 

@@ -354,7 +354,7 @@ Partial Public Class Compras
 
                     If imprime = 1 Then
 
-                        sql = sql & "UPDATE CHEQUERA SET ULTIMONUMERO =  @NUMEROCOMPROBANTE WHERE CODTIPOCHEQUE = " & detCheque.Rows(f).Item("CODTIPODEBITO") & " AND CODEMPRESA = " & codigo_empresa & " " & _
+                        sql = sql & "UPDATE CHEQUERA SET ULTIMONUMERO =  @NUMEROCOMPROBANTE WHERE CODTIPOCHEQUE = " & detCheque.Rows(f).Item("CODTIPOCHEQUE") & " AND CODEMPRESA = " & codigo_empresa & " " & _
                                      "AND NUMCUENTA = @pCUENTA AND CODBANCO = " & detCheque.Rows(f).Item("CODBANCO") & ""
                     End If
 

@@ -248,7 +248,7 @@ Partial Public Class Compras
                                 "" & codigo_usuario & ", " & "" &
                                 "" & codigo_empresa & ", GETDATE (), " & detCheque.Rows(puntero)("CODTIPOCHEQUE") & ",  " & " @FECHAVENCIMIENTO, " & "" & fechacheque & ", 0)"
                     If tipdeb = 1 Then
-                        sql = sql & "UPDATE CHEQUERA SET ULTIMONUMERO =  @NUMEROCOMPROBANTE WHERE CODTIPOCHEQUE = " & detCheque.Rows(puntero)("CODTIPODEBITO") & " AND CODEMPRESA = " & codigo_empresa & " " &
+                        sql = sql & "UPDATE CHEQUERA SET ULTIMONUMERO =  @NUMEROCOMPROBANTE WHERE CODTIPOCHEQUE = " & detCheque.Rows(puntero)("CODTIPOCHEQUE") & " AND CODEMPRESA = " & codigo_empresa & " " &
                             "AND NUMCUENTA = @NUMCUENTA AND CODBANCO = " & detCheque.Rows(puntero)("CODBANCO") & ""
                     End If
 
