@@ -71,9 +71,8 @@ Public Class Chofer
         myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarChofer")
         cm.Connection = cnn
         cm.Transaction = myTrans
-        CodChofer = sentFuncion.Maximo("codChofer", "Choferes") + 1
-
         Try
+            CodChofer = sentFuncion.Maximo("codChofer", "Choferes") + 1
 
             sql = ""
             sql = "INSERT INTO Choferes (CODChofer, CodUsuario, CodEmpresa, NumChofer, DesChofer, CEDULA, DIRECCION, FecGra) VALUES ( " & CodChofer & ",  " & CodUSU & ", " & CodEmpresa & ", @NumChofer, @DesChofer ,@Cedula,@Direccion, GETDATE())"
