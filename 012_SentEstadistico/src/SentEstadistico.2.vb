@@ -46,9 +46,9 @@ Partial Public Class SentEstadistico
             sql = ""
             sql = "DECLARE @EXISTE INTEGER, @CONDICION INTEGER, @NUMEROCOMPROBANTE INTEGER, @NUMORDEN INTEGER, " _
             & "@CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODTRANSFERENCIA), 0) + 1 FROM TRANFERENCIA WITH (UPDLOCK, HOLDLOCK)) " _
-            & "SET @CONDICION = 10 SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & CodEmpresa _
+            & "SET @CONDICION = 10 SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & CodEmpresa _
             & " AND D.CODSUCURSAL = " & SucursalOrigen & " AND D.IP = '" & Replace(ip, "'", "''") & "' AND D.CODCOMPROBANTE = " & TipoComprobante _
-            & ") WHILE @CONDICION = 10 " _
+            & "), 1) WHILE @CONDICION = 10 " _
             & "	BEGIN " _
             & "		SELECT @EXISTE=ISNULL(MAX(CODTRANSFERENCIA),0) FROM TRANFERENCIA" _
             & "        WHERE NUMTRANSFERENCIA = @NUMORDEN AND CODCOMPROBANTE = " & TipoComprobante & " AND CODSUCURSAL = " & SucursalOrigen _
