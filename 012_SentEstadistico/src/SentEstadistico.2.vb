@@ -166,7 +166,7 @@ Partial Public Class SentEstadistico
                 'DESCUENTA A LA SUCURSAL EN PRODUCTOSUCURSALVENCIMIENTO
                 '//////////////////////////////////////////////////////////
                 If vencimientoproducto = 1 Then
-                    Lote = Me.funcion.Descripcion_Tabla("lote", "PRODUCTOSUCURSALVENCIMIENTO", "codsucursal = " & SucursalDestino & " and codproducto = " & detalles.Rows(i).Item("Codproducto") & "and fechavcto = " & FechaTime & " --  ", "", CodEmpresa)
+                    Lote = Me.funcion.Descripcion_Tabla("lote", "PRODUCTOSUCURSALVENCIMIENTO", "codsucursal = " & SucursalDestino & " and codproducto = " & detalles.Rows(i).Item("Codproducto") & " and fechavcto = '" & FechaTime & "' --  ", "", CodEmpresa)
                     sql = ""
                     sql = "DECLARE @CODPRODUCTO NUMERIC(18) DECLARE @CODSUCURSAL NUMERIC(18) DECLARE @FECHA VARCHAR(10) DECLARE @FECHA2 VARCHAR(10) DECLARE @CANTIDAD NUMERIC(18,5) DECLARE @SUCURSALDESTINO NUMERIC(18) " _
                          & "/*PRODUCTOSUCURSALVENCIMIENTO*/ SET @CODPRODUCTO = " & detalles.Rows(i).Item("Codproducto") & " SET @CODSUCURSAL = " & SucursalOrigen & " SET @FECHA = @FECHATRANSFERENCIA " _
