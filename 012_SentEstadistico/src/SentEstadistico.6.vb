@@ -22,7 +22,7 @@ Partial Public Class SentEstadistico
                     "@NUMEROCOMPROBANTE INTEGER, " & vbCrLf & _
                     "@NUMORDEN INTEGER, " & vbCrLf & _
                     "@CODIGO AS NUMERIC(18) " & vbCrLf & _
-                    "SET @CODIGO = (SELECT ISNULL(MAX(CODESTADISTICO), 0) + 1 FROM ESTADISTICO) " & vbCrLf & _
+                    "SET @CODIGO = (SELECT ISNULL(MAX(CODESTADISTICO), 0) + 1 FROM ESTADISTICO WITH (UPDLOCK, HOLDLOCK)) " & vbCrLf & _
                     "SET @CONDICION = 10 " & vbCrLf & _
                     "SET @NUMORDEN = (SELECT ISNULL(MAX(D.ULTIMO)+1,1) AS ULTIMO FROM DETPC D " & vbCrLf & _
                     "WHERE D.CODEMPRESA = @CODEMPRESA " & vbCrLf & _
