@@ -37,7 +37,7 @@ Partial Public Class SentEstadistico
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCodigo)
         Catch ex As Exception
-
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -62,7 +62,7 @@ Partial Public Class SentEstadistico
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCodigo)
         Catch ex As Exception
-
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -155,7 +155,7 @@ Partial Public Class SentEstadistico
             da = New SqlDataAdapter(cmd)
             da.Fill(dtProducto)
         Catch ex As Exception
-
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -209,7 +209,7 @@ Partial Public Class SentEstadistico
                 Return 0
             End If
         Catch ex As Exception
-            Return 0
+            Throw
         Finally
             cmd.Parameters.Clear()
             dr.Close()
