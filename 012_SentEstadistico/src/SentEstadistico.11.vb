@@ -96,9 +96,7 @@ Partial Public Class SentEstadistico
     Public Function DsRecorrerStockActual(ByVal codigo_producto As Long) As DataTable
         ser.Abrir(sqlc)
 
-        ' Rows.Clear keeps the columns. DsRecorrerVcto8meses fills this same table, so after a
-        ' mix of calls Fill adds its columns next to the pivot columns already there. Both
-        ' methods return this one shared object.
+        ' Rows.Clear keeps the columns, and every call returns this one shared object.
         dtStock.Rows.Clear()
         sql = ""
 
@@ -292,7 +290,7 @@ Partial Public Class SentEstadistico
     Public Function DsRecorrerVcto8meses(ByVal codigo_producto As Long) As DataTable
         ser.Abrir(sqlc)
 
-        dtStock.Rows.Clear()
+        Dim dtVencimiento As New DataTable
 
         sql = ""
 
@@ -307,14 +305,14 @@ Partial Public Class SentEstadistico
             cmd.CommandText = sql
             cmd.Connection = sqlc
             da = New SqlDataAdapter(cmd)
-            da.Fill(dtStock)
+            da.Fill(dtVencimiento)
 
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
-        Return dtStock
+        Return dtVencimiento
 
     End Function
 
