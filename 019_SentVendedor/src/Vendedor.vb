@@ -116,6 +116,7 @@ Public Class Vendedor
         cnn = New SqlConnection
         cnn = ser.Abrir()
 
+        Try
         b = Convert.ToDateTime(CStr(Now), formato)
         strFecha = CStr(b)
 
@@ -132,7 +133,6 @@ Public Class Vendedor
             strcrmemail = "@CRMEMAIL"
         End If
 
-        Try
             sql = ""
             ' NUMVENDEDOR and CODEMPRESA are not changed here; numVendedor and EmpCodigo only feed
             ' the audit entry.
