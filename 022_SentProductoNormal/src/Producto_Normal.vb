@@ -380,7 +380,7 @@ Public Class Producto_Normal
             If direccionImagen <> "" Then
                 'abrir archivo
                 file = New IO.FileStream(direccionImagen, IO.FileMode.Open)
-                ReDim datos(file.Length)
+                ReDim datos(file.Length - 1)
 
                 file.Read(datos, 0, file.Length)
                 sql = ""
@@ -596,7 +596,7 @@ Public Class Producto_Normal
             If direccionImagen <> "" Then
                 'abrir archivo
                 file = New IO.FileStream(direccionImagen, IO.FileMode.Open)
-                ReDim datos(file.Length)
+                ReDim datos(file.Length - 1)
 
                 file.Read(datos, 0, file.Length)
                 sql = ""

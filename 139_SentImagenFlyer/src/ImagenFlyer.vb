@@ -75,7 +75,7 @@ Public Class ImagenFlyer
                 'Si hay imagen, actualizo
 
                 file = New IO.FileStream(direccionImagen, IO.FileMode.Open)
-                ReDim datos(file.Length)
+                ReDim datos(file.Length - 1)
                 file.Read(datos, 0, file.Length)
                 sql = ""
                 sql = ("UPDATE IMAGENFLYER SET IMAGEN = @IMAGEN WHERE CODIMAGEN = " & codImagen & "") & ""
@@ -252,7 +252,7 @@ Public Class ImagenFlyer
                 'Si hay imagen, actualizo
 
                 file = New IO.FileStream(direccionImagen, IO.FileMode.Open)
-                ReDim datos(file.Length)
+                ReDim datos(file.Length - 1)
                 file.Read(datos, 0, file.Length)
                 sql = ""
                 sql = ("UPDATE PRODUCTOS SET IMAGEN = @IMAGEN WHERE CODPRODUCTO = " & codProducto & "") & ""
@@ -409,7 +409,7 @@ Public Class ImagenFlyer
                 'Si hay imagen, actualizo
 
                 file = New IO.FileStream(direccionImagen, IO.FileMode.Open)
-                ReDim datos(file.Length)
+                ReDim datos(file.Length - 1)
                 file.Read(datos, 0, file.Length)
                 sql = ""
                 sql = ("UPDATE IMAGENFLYER SET IMAGEN = @IMAGEN WHERE CODIMAGEN = " & codImagen & "") & ""

@@ -293,7 +293,7 @@ Public Class Precio
             ' stored picture.
             If direccionImagen <> "" Then
                 file = New IO.FileStream(direccionImagen, IO.FileMode.Open)
-                ReDim datos(file.Length)
+                ReDim datos(file.Length - 1)
 
                 file.Read(datos, 0, file.Length)
 
