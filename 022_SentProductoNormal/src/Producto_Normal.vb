@@ -284,14 +284,17 @@ Public Class Producto_Normal
             numColor = "NULL"
         End If
 
+        Dim categoria As String = codCategoria.ToString()
+        Dim subCategoria As String = codSubCategoria.ToString()
+        Dim marca As String = codMarca.ToString()
         If codCategoria = 0 Then
-            codCategoria = "NULL"
+            categoria = "NULL"
         End If
         If codSubCategoria = 0 Then
-            codSubCategoria = "NULL"
+            subCategoria = "NULL"
         End If
         If codMarca = 0 Then
-            codMarca = "NULL"
+            marca = "NULL"
         End If
 
         If numtalle = "" Then
@@ -320,7 +323,7 @@ Public Class Producto_Normal
         Try
             sql = ""
             'obtener el ultimo codigo
-            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODPRODUCTO), 0) + 1 FROM PRODUCTOS)"
+            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODPRODUCTO), 0) + 1 FROM PRODUCTOS WITH (UPDLOCK, HOLDLOCK))"
 
             sql = sql & " INSERT INTO PRODUCTOS(CODPRODUCTO, CODRUBRO, CODFAMILIA, CODLINEA, NUMCOLOR, COL_CODEMPRESA, " & _
                                     "NUMTALLE, TAL_CODEMPRESA, CODIVA, CODMEDIDA, CODMONEDA, CODESTADOPRODUCTO, CUENTAMERCADERIA, " & _
@@ -336,7 +339,7 @@ Public Class Producto_Normal
                                     "@FECHAINGRESO, @CODIGOORIGINAL, " & productoActivo & ", @ULTIMOCOSTO, " & _
                                     "@PORCENCOMI, GETDATE(), " & codProveedor & ", @ORDPRE, " & _
                                     "@PESOMINIMO, @PESOMAXIMO, @CANTIDADMAYORISTA, " & actualizarStock & ", @COSTOPP, " & _
-                                    codCategoria & ", " & codSubCategoria & ", " & codMarca & ", " & _
+                                    categoria & ", " & subCategoria & ", " & marca & ", " & _
                                     "@STOCKPAQUETE, @CANTIDAD, @PORCENCANTIDAD, @OBSERVACION)"
 
             cmd.Parameters.AddWithValue("@NUMCOLOR", ValorParametro(numColor))
@@ -423,6 +426,7 @@ Public Class Producto_Normal
             Return False
         Finally
             cmd.Parameters.Clear()
+            If Not file Is Nothing Then file.Close()
             ser.Cerrar(sqlc)
         End Try
     End Function
