@@ -247,6 +247,23 @@ Public Class TablasTests
         End Using
     End Sub
 
+    ''' <summary>Quitar deletes one branch's accounts, and the audit names the product and that branch.</summary>
+    <Fact>
+    Public Sub CuentaProductoSucursal_QuitarUnaSucursal_AuditaEsaSucursal()
+        Valor("INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO, PRODUCTOACTIVO) VALUES (62, 1, '6201', 'HARINA', 1) " &
+              "INSERT INTO CUENTASUCURSAL (CODSUCURSAL, CODPRODUCTO, CODEMPRESA) VALUES (1, 62, 1)")
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim p = CType(Sesion.Pulsar("CuentaProductoSucursalToolStripMenuItem"), CuentaProductoSucursal)
+            Escribir(p.TextBox1, "6201", p.TextBox3)
+            p.dgdatos.CurrentCell = p.dgdatos.Rows(0).Cells("NUMSUCURSAL")
+            Confirmando(p.cmdQuitar)
+            Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM CUENTASUCURSAL WHERE CODPRODUCTO = 62")))
+            Assert.Equal("62", CStr(Valor("SELECT RTRIM(NUMCODIGO) FROM AUDITORIATABLAS WHERE TABLA = 'Cuentas - Producto Sucursal' AND DESCRIPCION LIKE 'HARINA Nro. Sucursal%'")))
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
     ''' <summary>
     ''' A vehicle typed in the screen is saved; changing another one keeps the brand, type and
     ''' supplier that it was saved with.
