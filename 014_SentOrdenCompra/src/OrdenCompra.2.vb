@@ -192,13 +192,14 @@ Public Class OrdenCompra
         cmd.Transaction = myTrans
         Try
             sql = ""
-            sql = "UPDATE ORDENCOMPRA SET CODMONEDA = " & codigo_moneda & ", CODUSUARIO = " & codigo_usuario & ", CODPROVEEDOR = " & codigo_proveedor & ", FECHAORDEN = @FECHAORDEN, COTIZACION1 = @COTIZACION1, COTIZACION2 = @COTIZACION2, ESTADO = " & estado & ", PLAZOENTREGA = @PLAZO, FECGRA = GETDATE() WHERE CODORDENCOMPRA = " & cod_orden & ""
+            sql = "UPDATE ORDENCOMPRA SET CODMONEDA = " & codigo_moneda & ", CODUSUARIO = " & codigo_usuario & ", CODPROVEEDOR = " & codigo_proveedor & ", CODTRANSPORTE = @CODTRANSPORTE, FECHAORDEN = @FECHAORDEN, COTIZACION1 = @COTIZACION1, COTIZACION2 = @COTIZACION2, ESTADO = " & estado & ", PLAZOENTREGA = @PLAZO, FECGRA = GETDATE() WHERE CODORDENCOMPRA = " & cod_orden & ""
             cmd.CommandText = sql
             cmd.Parameters.Clear()
             cmd.Parameters.AddWithValue("@FECHAORDEN", If(fecha_orden, ""))
             cmd.Parameters.AddWithValue("@COTIZACION1", If(cotizacion1, ""))
             cmd.Parameters.AddWithValue("@COTIZACION2", If(cotizacion2, ""))
             cmd.Parameters.AddWithValue("@PLAZO", If(plazo, ""))
+            cmd.Parameters.AddWithValue("@CODTRANSPORTE", codTransporte)
             cmd.ExecuteNonQuery()
             sql = ""
             ' Lines are replaced as a whole. Existing ones are deleted and the rows in detalles
