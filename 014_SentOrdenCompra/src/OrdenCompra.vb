@@ -177,14 +177,12 @@ Public Class OrdenCompra
 
             Catch exRoll As System.Data.SqlClient.SqlException
 
-                ' On a failed rollback both branches still end by returning 0. This one just skips
-                ' the second message.
+                ' On a failed rollback both branches still end by returning 0.
                 If Not myTrans.Connection Is Nothing Then
                     MsgBox("Error" + ControlChars.CrLf + exRoll.Message)
                     Return 0
                 End If
             End Try
-            MsgBox("Error" + ControlChars.CrLf + ex.Message)
             Return 0
         Finally
             ' Runs even after the Return statements above, so the connection is closed on every
