@@ -467,7 +467,7 @@ Public Class Proveedor
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(cnn)
         End Try
         Return nombre
