@@ -134,6 +134,7 @@ Public Class GeneraPrecio
                 " SET @LISTAPRECIO = " & dt1.Rows(i).Item("CODLISTA") & " " &
                 " SET @LISTAPRECIOBASE = " & dt1.Rows(i).Item("CODLISTABASE") & " " &
                 " SET @PORCENTAJEAUMENTO = @PORCENTAJEPARAM " &
+                " SET @REDONDEO = (SELECT REDONDEO FROM TIPOLISTA WHERE CODLISTA = @LISTAPRECIO) " &
                 " SET @CODEMPRESA = " & Codigo_Empresa & " " &
                 " SET @CODUSUARIO = " & Codigo_Usuario & " " &
                 " SET @CODSUCURSALLISTA = " & codsucursal & " " &
@@ -203,6 +204,7 @@ Public Class GeneraPrecio
                     " SET @LISTAPRECIO = " & dt2.Rows(j).Item("CODLISTA") & " " &
                     " SET @LISTAPRECIOBASE = " & dt2.Rows(j).Item("CODLISTABASE") & " " &
                     " SET @PORCENTAJEAUMENTO = @PORCENTAJEPARAM " &
+                    " SET @REDONDEO = (SELECT REDONDEO FROM TIPOLISTA WHERE CODLISTA = @LISTAPRECIO) " &
                     " SET @CODEMPRESA = " & Codigo_Empresa & " " &
                     " SET @CODUSUARIO = " & Codigo_Usuario & " " &
                     " SET @CODSUCURSALLISTA = " & codsucursal & " " &
