@@ -1096,7 +1096,7 @@ Public Class PRODUCCIONHUEVOS
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
 
-            auditoria.InsertarTabla("Producción de Huevos", numProduccion, fechaProduccion, 1, 0, 0, codUsuario, codEmpresa, cmd)
+            auditoria.InsertarTabla("Producción de Huevos", numProduccion, fechaProduccion, 0, 1, 0, codUsuario, codEmpresa, cmd)
             Dim Sucursaldescri As String = funcion.Descripcion_Tabla("LTRIM(RTRIM(NUMSUCURSAL)) + ' ' + LTRIM(RTRIM(DESSUCURSAL))", "SUCURSAL", "CODSUCURSAL", codSucursal, codEmpresa)
             Dim Monedadescri As String = funcion.Descripcion_Tabla("NUMMONEDA", "MONEDA", "CODMONEDA", codMoneda, codEmpresa)
             auditoria.InsertarMovimiento("Producción de Huevos", Sucursaldescri, "Producción nº " & numProduccion & " del " & fechaProduccion, numProduccion, Monedadescri, cotizacion1, cotizacion2, fechaProduccion, Now.ToShortDateString, "Cantidad: " & cantidadProdMod & " ,costo inicial " & CostoProdMod, 0, "", 0, 1, 0, codUsuario, codEmpresa, cmd)
