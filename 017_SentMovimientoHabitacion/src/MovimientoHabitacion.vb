@@ -732,7 +732,7 @@ Public Class MovimientoHabitacion
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             cmd.Parameters.Clear()
             ser.Cerrar(sqlc)
         End Try
@@ -782,7 +782,7 @@ Public Class MovimientoHabitacion
             MsgBox(ex.ToString)
             Return 0
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             cmd.Parameters.Clear()
             ser.Cerrar(sqlc)
         End Try
@@ -833,7 +833,7 @@ Public Class MovimientoHabitacion
             MsgBox(ex.ToString)
             Return 0
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             cmd.Parameters.Clear()
             ser.Cerrar(sqlc)
         End Try
@@ -936,7 +936,7 @@ Public Class MovimientoHabitacion
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             cmd.Parameters.Clear()
             ser.Cerrar(sqlc)
         End Try
@@ -970,7 +970,7 @@ Public Class MovimientoHabitacion
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             cmd.Parameters.Clear()
             ser.Cerrar(sqlc)
         End Try
