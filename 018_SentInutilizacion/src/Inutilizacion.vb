@@ -400,7 +400,7 @@ Public Class Inutilizacion
             End If
         Catch ex As Exception
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
         Return 0
@@ -423,7 +423,7 @@ Public Class Inutilizacion
         Catch ex As Exception
             Return 0
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
         Return 0
