@@ -389,7 +389,7 @@ Public Class GeneraPrecio
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("InsertaPrecio")
-            Catch ex1 As SqlException
+            Catch ex1 As Exception
                 If myTrans.Connection IsNot Nothing Then
                     Return False
                 End If
