@@ -131,7 +131,7 @@ Public Class OrdenCompra
             Try
                 ' Rollback throws if the connection is already gone. Either way the caller gets 0.
                 myTrans.Rollback("InsertarOrden")
-            Catch ex2 As SqlException
+            Catch ex2 As Exception
                 If Not myTrans.Connection Is Nothing Then
                     MsgBox("Error" & vbCrLf & ex2.Message, MsgBoxStyle.OkOnly)
                     Return 0
@@ -169,7 +169,7 @@ Public Class OrdenCompra
             MsgBox("Error" & vbCrLf & ex.Message, MsgBoxStyle.OkOnly)
             Try
                 myTrans.Rollback("EliminarOrden")
-            Catch ex2 As SqlException
+            Catch ex2 As Exception
                 MsgBox("Error" & vbCrLf & ex2.Message, MsgBoxStyle.OkOnly)
                 If Not myTrans.Connection Is Nothing Then
                     Return False
@@ -240,7 +240,7 @@ Public Class OrdenCompra
             MsgBox("Error" & vbCrLf & ex.Message, MsgBoxStyle.OkOnly)
             Try
                 myTrans.Rollback("ModificarOrden")
-            Catch ex2 As SqlException
+            Catch ex2 As Exception
                 MsgBox("Error" & vbCrLf & ex2.Message, MsgBoxStyle.OkOnly)
                 If Not myTrans.Connection Is Nothing Then
                     Return False

@@ -175,7 +175,7 @@ Public Class OrdenCompra
             Try
                 myTrans.Rollback("InsertarOrden")
 
-            Catch exRoll As System.Data.SqlClient.SqlException
+            Catch exRoll As Exception
 
                 ' On a failed rollback both branches still end by returning 0.
                 If Not myTrans.Connection Is Nothing Then
@@ -227,7 +227,7 @@ Public Class OrdenCompra
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("EliminarOrden")
-            Catch ex_rollback As System.Data.SqlClient.SqlException
+            Catch ex_rollback As Exception
                 MsgBox(ex_rollback.ToString)
                 If Not (myTrans.Connection Is Nothing) Then
                     Return False
@@ -323,7 +323,7 @@ Public Class OrdenCompra
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("ModificarOrden")
-            Catch exRollback As System.Data.SqlClient.SqlException
+            Catch exRollback As Exception
                 MsgBox(exRollback.ToString)
                 If Not (myTrans.Connection Is Nothing) Then
                     Return False

@@ -542,7 +542,7 @@ Public Class Inutilizacion
         Catch ex As Exception
             Try
                 myTrans.Rollback("AnularTransferencia")
-            Catch exRoll As SqlClient.SqlException
+            Catch exRoll As Exception
                 If myTrans.Connection IsNot Nothing Then
                     Return False
                 End If
