@@ -148,6 +148,7 @@ Public Class ProcesosTests
             g.TxtMoneda3.Text = "0"
             Respondiendo(Sub() g.cmdActualizar.PerformClick())
             Assert.Equal(1100D, CDec(Sql(db, "SELECT PRECIOVENTA FROM PRECIO WHERE CODLISTA = 582 AND CODPRODUCTO = 58")))
+            Assert.Equal("0", Convert.ToString(Sql(db, "SELECT REDONDEO FROM PRECIO WHERE CODLISTA = 582 AND CODPRODUCTO = 58")))
         End Using
     End Sub
 

@@ -56,6 +56,7 @@ Public Class MovimientosTests
         Next
         Ejecutar("INSERT INTO PROVEEDOR (CODPROVEEDOR, CODEMPRESA, NUMPROVEEDOR, APELLIDO, NOMBRE) VALUES (1, 1, '1', 'PROVEEDOR', 'UNO')")
         Ejecutar("INSERT INTO TIPOTRANSPORTE (CODTRANSPORTE, CODEMPRESA, NUMTRANSPORTE, DESTRANSPORTE) VALUES (1, 1, '1', 'PROPIO')")
+        Ejecutar("INSERT INTO TIPOTRANSPORTE (CODTRANSPORTE, CODEMPRESA, NUMTRANSPORTE, DESTRANSPORTE) VALUES (2, 1, '2', 'FLETE')")
         Ejecutar("INSERT INTO SUCURSAL (CODSUCURSAL, CODEMPRESA, NUMSUCURSAL, DESSUCURSAL, CODSUCURSALPERTENECE) VALUES (2, 1, 2, 'DEPOSITO', 2)")
     End Sub
 
@@ -162,11 +163,13 @@ Public Class MovimientosTests
                          f.cmdGrabar.PerformClick()
                          f.cmdModificar.PerformClick()
                          f.TextBox18.Text = "30 DIAS"
+                         Escribir(f.TextBox7, "2")
                          f.cmdGrabar.PerformClick()
                          f.Close()
                      End Sub)
         End Using
         Assert.Equal("30 DIAS", CStr(Ejecutar("SELECT RTRIM(PLAZOENTREGA) FROM ORDENCOMPRA WHERE CODCOMPROBANTE = 42")))
+        Assert.Equal(2L, CLng(Ejecutar("SELECT CODTRANSPORTE FROM ORDENCOMPRA WHERE CODCOMPROBANTE = 42")))
         Assert.Equal("1", CStr(Ejecutar("SELECT RTRIM(NUMORDENCOMPRA) FROM ORDENCOMPRA WHERE CODPROVEEDOR = 1 AND CODCOMPROBANTE = 42")))
         Assert.Equal(2000D, CDec(Ejecutar("SELECT SUM(CANTIDAD * COSTO) FROM ORDENCOMPRADETALLE WHERE CODPRODUCTO = 31")))
         Assert.Equal(1L, CLng(Ejecutar("SELECT ULTIMO FROM DETPC WHERE CODCOMPROBANTE = 42")))
