@@ -488,7 +488,7 @@ Public Class IngresoDerivadosProductosTerminados
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
         ' Reached only after an exception. Nothing converted to Decimal is 0.

@@ -484,7 +484,7 @@ Public Class IngresoDerivadosProductosTerminaodos2_0
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If Not dr Is Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
         ' This line is reached only after an exception, so any failure reads as zero pending.

@@ -484,7 +484,7 @@ Public Class IngresoPastaProductosTerminados
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
         ' Reached only after an error, so a failure looks the same as nothing outstanding.
