@@ -507,10 +507,13 @@ Public Class PresupuestoVenta
         da = New SqlDataAdapter
         sql = ""
         sql = "select codpresupuesto from presupuestoventas V where V.codempresa = " & codigo_empresa & "  and V.tipoprecio = " & tipoPrecio & "and V.tipoventaneta = " & tipoventaneta & " "
-        da = New SqlDataAdapter(sql, cnn)
-        ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da = New SqlDataAdapter(sql, cnn)
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
@@ -821,10 +824,13 @@ Public Class PresupuestoVenta
         sql = ""
         sql = "SELECT  " & campo_Cod & " , rtrim(" & campo_Num & ") as " & campo_Num & " , rtrim(" & campo_Des & ") " & _
               "as  " & campo_Des & "  FROM " & nombre_tabla & "  WHERE CODEMPRESA = " & valor_empresa & "  AND ORDEN = 1"
-        da = New SqlDataAdapter(sql, cnn)
-        ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da = New SqlDataAdapter(sql, cnn)
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
