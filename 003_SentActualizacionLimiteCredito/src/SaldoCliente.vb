@@ -45,7 +45,7 @@ Namespace Global.SentSaldoCliente
             cmd.Parameters.AddWithValue("@CODEMPRESA", EmpCodigo)
             cmd.Parameters.AddWithValue("@CODMONEDA", codmoneda)
             cmd.Parameters.AddWithValue("@COTIZACION", If(Val(cotizacion) = 0, 1D, CDec(Val(cotizacion))))
-            Return cmd.ExecuteReader
+            Return cmd.ExecuteReader(CommandBehavior.CloseConnection)
         End Function
 
         ''' <summary>
@@ -60,7 +60,7 @@ Namespace Global.SentSaldoCliente
             cmd = New SqlCommand(sql, cnn)
             cmd.Parameters.AddWithValue("@CODCLIENTE", codcliente)
             cmd.Parameters.AddWithValue("@CODEMPRESA", EmpCodigo)
-            Return cmd.ExecuteReader
+            Return cmd.ExecuteReader(CommandBehavior.CloseConnection)
         End Function
 
         ''' <summary>
@@ -74,7 +74,7 @@ Namespace Global.SentSaldoCliente
             cmd = New SqlCommand(sql, cnn)
             cmd.Parameters.AddWithValue("@CODCLIENTE", codcliente)
             cmd.Parameters.AddWithValue("@CODEMPRESA", EmpCodigo)
-            Return cmd.ExecuteReader
+            Return cmd.ExecuteReader(CommandBehavior.CloseConnection)
         End Function
 
         ''' <summary>
@@ -93,7 +93,7 @@ Namespace Global.SentSaldoCliente
             cmd = New SqlCommand(sql, cnn)
             cmd.Parameters.AddWithValue("@CODVENDEDOR", codVendedor)
             cmd.Parameters.AddWithValue("@FECHA", If(fecha, ""))
-            Return cmd.ExecuteReader
+            Return cmd.ExecuteReader(CommandBehavior.CloseConnection)
         End Function
 
         Private Function Saldos(ByVal codcliente As Long, ByVal EmpCodigo As Long, ByVal hastafecha As String, ByVal soloVencido As Boolean) As SqlDataReader
@@ -119,7 +119,7 @@ Namespace Global.SentSaldoCliente
             cmd.Parameters.AddWithValue("@CODCLIENTE", codcliente)
             cmd.Parameters.AddWithValue("@CODEMPRESA", EmpCodigo)
             cmd.Parameters.AddWithValue("@HASTAFECHA", If(hastafecha, ""))
-            Return cmd.ExecuteReader
+            Return cmd.ExecuteReader(CommandBehavior.CloseConnection)
         End Function
 
     End Class
