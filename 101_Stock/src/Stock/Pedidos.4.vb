@@ -100,7 +100,7 @@ Partial Public Class Pedidos
                     ' When CALCIVA is 1 and Gravada is not 0, the divisor is 1 and the tax rate is
                     ' 0, so Iva comes out 0.
                     If CALCIVA = 1 Then
-                        If CType(TxtMoneda6.Text, Decimal) = 0 Then
+                        If CType(dtDetalle.Rows(num2).Item("Gravada"), Decimal) = 0 Then
                             vporcentajeMas = vporcentajeMasCincuenta
                             iva = porcentajeiva
                         Else
@@ -121,9 +121,8 @@ Partial Public Class Pedidos
                         totalcantoxdescuento = (cantidad * preciobruto * totaldescuentopromocmensual) / 100
                         totalcantoxdescuento = Math.Round(totalcantoxdescuento, canDecimales)
                         ' TxtMoneda6 is overwritten for every matching row, so this test and the
-                        ' one before it read the Gravada of the previous matching row, not a fixed
-                        ' form value.
-                        If TxtMoneda6.Text = 0 Then    'si gravado es 0 tiene precio mas iva
+                        ' one before it read the Gravada stored in the row itself.
+                        If CType(dtDetalle.Rows(num2).Item("Gravada"), Decimal) = 0 Then    'si gravado es 0 tiene precio mas iva
                             cantidadestockedicion = (cantidad * preciobruto)
                             totaliva = 0
                             Exentaiva = 0
@@ -157,7 +156,8 @@ Partial Public Class Pedidos
                 Next num2
             End If
         Catch ex As Exception
-            Mensaje("Seleccione una linea!")
+            MsgBox(ex.ToString)
+            Exit Sub
         End Try
 
         ' Lines are renumbered 1..n after the deletes so Lin has no gaps.
@@ -407,7 +407,7 @@ Partial Public Class Pedidos
 
         ' The search is limited to the current branch. The Fecha column uses style 103, which is
         ' dd/mm/yyyy.
-        MdBuscador.Buscar_Tabla("PEDIDO P INNER JOIN TIPOCOMPROBANTE TC ON P.CODCOMPROBANTE = TC.CODCOMPROBANTE INNER JOIN CLIENTES C ON P.CODCLIENTE = C.CODCLIENTE INNER JOIN VENDEDOR V ON V.CODVENDEDOR = P.CODVENDEDOR", "P.NUMPEDIDO", "P.CODPEDIDO", "P.NUMPEDIDO", "Buscar Pedido", "P.CODSUCURSAL = " & SucCodigo & " AND P.CODEMPRESA = ", "", "", "V.DESVENDEDOR", "Vendedor", "RTRIM(C.APELLIDO)", "Cliente", "(CASE (SELECT ISNULL(CODPEDIDO,0) FROM VENTAS WHERE CODPEDIDO = P.CODPEDIDO) WHEN 0 THEN 'NO FACTURADO' ELSE 'FACTURADO' END)", "Estado", "CONVERT(VARCHAR(10), P.FECHAPEDIDO, 103)", "Fecha", "")
+        MdBuscador.Buscar_Tabla("PEDIDO P INNER JOIN TIPOCOMPROBANTE TC ON P.CODCOMPROBANTE = TC.CODCOMPROBANTE INNER JOIN CLIENTES C ON P.CODCLIENTE = C.CODCLIENTE INNER JOIN VENDEDOR V ON V.CODVENDEDOR = P.CODVENDEDOR", "P.NUMPEDIDO", "P.CODPEDIDO", "P.NUMPEDIDO", "Buscar Pedido", "P.CODSUCURSAL = " & SucCodigo & " AND P.CODEMPRESA = ", "", "", "V.DESVENDEDOR", "Vendedor", "RTRIM(C.APELLIDO)", "Cliente", "(CASE ISNULL((SELECT CODPEDIDO FROM VENTAS WHERE CODPEDIDO = P.CODPEDIDO),0) WHEN 0 THEN 'NO FACTURADO' ELSE 'FACTURADO' END)", "Estado", "CONVERT(VARCHAR(10), P.FECHAPEDIDO, 103)", "Fecha", "")
 
         ' A value of 0 means no order was picked in the search screen.
         If Campo_clave_tablas <> 0 Then
