@@ -20,7 +20,7 @@ Partial Public Class Pedidos
     ' Up to nine passes run, each with a looser match than the last: 1 is branch CodSucursal plus
     ' list, 2 is branch TextBox35.Tag plus list, 3 is currency TextBox6.Tag plus list, 4 is list
     ' only, 5 is currency TextBox6.Tag, 6 is currency TextBox15.Tag, 7 is currency TextBox16.Tag,
-    ' 8 is list Val(TextBox11.Text), and 9 takes any row. A match on passes 1-6 or 8 ends the
+    ' 8 is list Val(TextBox11.Text), and 9 takes any row. A match on passes 1-8 ends the
     ' search.
     Do While bucle <= 9
         For fila = 0 To detPrecio.Rows.Count - 1
@@ -141,7 +141,7 @@ Partial Public Class Pedidos
                         c = CDec(TxtMoneda24.Text)
                         txtPrecio.Text = Math.Round(((CDec(txtPrecio.Text) * c) / pr), canDecimales)
                         pv = CDec(txtPrecio.Text)
-                        bucle = 8
+                        bucle = 9 'sale del do
                         Exit for ' sale del for
                     End If
                 Case Is = 8
