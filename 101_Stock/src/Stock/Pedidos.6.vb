@@ -11,6 +11,7 @@ Partial Public Class Pedidos
         Dim KeyAscii As Short = Asc(e.KeyChar)
         If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
+            e.Handled = True
         Else
             If KeyAscii = 13 Then
                 Fecha1.Focus()
@@ -26,6 +27,7 @@ Partial Public Class Pedidos
         Dim KeyAscii As Short = Asc(e.KeyChar)
         If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
+            e.Handled = True
         Else
             If KeyAscii = 42 Then
                 Mensaje(Fecha1.Mensaje)
@@ -43,6 +45,7 @@ Partial Public Class Pedidos
         Dim KeyAscii As Short = Asc(e.KeyChar)
         If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
+            e.Handled = True
         Else
             If KeyAscii = 13 Then TextBox2.Focus()
             If KeyAscii = 42 Then
@@ -94,6 +97,7 @@ Partial Public Class Pedidos
         Dim KeyAscii As Short = Asc(e.KeyChar)
         If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
+            e.Handled = True
         Else
             If KeyAscii = 13 Then TextBox9.Focus()
             If KeyAscii = 42 Then
@@ -119,6 +123,7 @@ Partial Public Class Pedidos
         Dim KeyAscii As Short = Asc(e.KeyChar)
         If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
+            e.Handled = True
         Else
             If KeyAscii = 13 Then TextBox6.Focus()
             If KeyAscii = 0 Then
@@ -132,6 +137,7 @@ Partial Public Class Pedidos
         Dim KeyAscii As Short = Asc(e.KeyChar)
         If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
+            e.Handled = True
         Else
             If KeyAscii = 42 Then
                 Buscar_Tabla("MONEDA", "DESMONEDA", "CODMONEDA", "NUMMONEDA",
@@ -158,6 +164,7 @@ Partial Public Class Pedidos
         Dim KeyAscii As Short = Asc(e.KeyChar)
         If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
+            e.Handled = True
         Else
             If KeyAscii = 42 Then
                 Buscar_Tabla("PRODUCTOS", "DESPRODUCTO", "CODPRODUCTO", "CODIGOBARRA",
