@@ -18,6 +18,7 @@ Partial Public Class Pedidos
         Dim i As Long
         Dim cantidadtotal As Decimal
         Dim ItmDetalle As Integer
+        Dim rowItmDetalle As DataRow = Nothing
         Dim cod_subcat_producto As Decimal = Principal.funcion.Validar_Tabla("CODSUBCATEGORIA", "PRODUCTOS", "CODPRODUCTO", TextBox9.Tag, Principal.EmpCodigo)
 
         cantidad = TxtMoneda3.Text
@@ -134,6 +135,7 @@ Partial Public Class Pedidos
             dtDetalle.Rows(X - 1).Item("CantidadAux") = cantidad
             dtDetalle.Rows(X - 1).Item("CodSubCatPromocion") = 0
             ItmDetalle = X - 1
+            rowItmDetalle = dtDetalle.Rows(X - 1)
             'ESTO ESTA MODIFICADO EL 14 DE AGOSTO 2010 ES PARA QUE CUANDO UN ITEM ES ELIMINADO Y LUEGO SE INGRESA NUEVO Y SE OPRIME GRABAR
         End If
         'se aplica el buscador de promocion
@@ -178,6 +180,7 @@ Partial Public Class Pedidos
             Next
 
             dtDetalle.DefaultView.RowFilter = ""
+            If Not rowItmDetalle Is Nothing Then ItmDetalle = dtDetalle.Rows.IndexOf(rowItmDetalle)
 
             'definir si aplica la promocio por producto o por subcategoria de producto
             If dr.HasRows = True And Not dr2.HasRows = True Then
@@ -221,7 +224,7 @@ Partial Public Class Pedidos
                                     desc_or_bonif = 1
                                     Do
                                         porc_limit = InputBox("Ingrese el porcentaje de descuento a aplicar", "Porcentaje", dr_main("PorcentajeDescuento"))
-                                    Loop While dr_main("PorcentajeDescuento") > porc_limit
+                                    Loop While dr_main("PorcentajeDescuento") < porc_limit
                                 End If
 
 
@@ -253,13 +256,13 @@ Partial Public Class Pedidos
                                     TxtMoneda5.TextoSQL(Math.Round(exenta, canDecimales))
                                     TxtMoneda6.TextoSQL(Math.Round(gravada, canDecimales))
                                     If EstadoDetalle = 2 Then
-                                        dtDetalle.Rows(dgDetalle.CurrentRowIndex).Item("PorDesc") = dr_main("PorcentajeDescuento")
+                                        dtDetalle.Rows(dgDetalle.CurrentRowIndex).Item("PorDesc") = porcendescuento
                                         dtDetalle.Rows(dgDetalle.CurrentRowIndex).Item("Descuento") = totaldescuentoLinea
                                         dtDetalle.Rows(dgDetalle.CurrentRowIndex).Item("Exenta") = TxtMoneda5.Text
                                         dtDetalle.Rows(dgDetalle.CurrentRowIndex).Item("Gravada") = TxtMoneda6.Text
                                         dtDetalle.Rows(dgDetalle.CurrentRowIndex).Item("Iva") = iva
                                     Else
-                                        dtDetalle.Rows(ItmDetalle).Item("PorDesc") = dr_main("PorcentajeDescuento")
+                                        dtDetalle.Rows(ItmDetalle).Item("PorDesc") = porcendescuento
                                         dtDetalle.Rows(ItmDetalle).Item("Descuento") = totaldescuentoLinea
                                         dtDetalle.Rows(ItmDetalle).Item("Exenta") = TxtMoneda5.Text
                                         dtDetalle.Rows(ItmDetalle).Item("Gravada") = TxtMoneda6.Text
@@ -307,7 +310,9 @@ Partial Public Class Pedidos
                                         'fin de traer producto promocionado ------------------------------
                                         If porctivaxiva = 0 Then
                                             exenta = cantidad * cantidadbruta
+                                            gravada = 0
                                         Else
+                                            exenta = 0
                                             gravada = cantidad * cantidadbruta
                                         End If
                                         TxtMoneda5.TextoSQL(Math.Round(exenta, canDecimales))
@@ -343,7 +348,7 @@ Partial Public Class Pedidos
                                 'traer las bonificaciones restantes al numero de promo
                                 Dim cantbon As Decimal = dr_main("CANTIDADBON")
                                 Dim cantminprometer As Decimal = dr_main("CANTIDADPRO")
-                                Dim numerodepromo As Decimal = Int(Math.Round(cantidadtotal / cantminprometer))
+                                Dim numerodepromo As Decimal = Int(cantidadtotal / cantminprometer)
                                 If numerodepromo = 0 Then
                                     numerodepromo = 1
                                 End If
@@ -380,7 +385,9 @@ Partial Public Class Pedidos
                                     'fin de traer producto promocionado ------------------------------
                                     If porctivaxiva = 0 Then
                                         exenta = cantidad * cantidadbruta
+                                        gravada = 0
                                     Else
+                                        exenta = 0
                                         gravada = cantidad * cantidadbruta
                                     End If
                                     TxtMoneda5.TextoSQL(Math.Round(exenta, canDecimales))
@@ -465,7 +472,7 @@ Partial Public Class Pedidos
                                                 cantidadbruta = dtDetalle.Rows(iddd).Item("precioventabruto")
                                                 cantidad = dtDetalle.Rows(iddd).Item("Cantidad")
                                                 porctivaxiva = dtDetalle.Rows(iddd).Item("PorIva")
-                                                porcendescuento = dtDetalle.Rows(iddd).Item("PorDesc")
+                                                porcendescuento = dr_main("PorcentajeDescuento")
                                                 totaldescuento = (cantidadbruta * porcendescuento) / 100
                                                 totaldescuento = Math.Round(totaldescuento, canDecimales)
                                                 totaldescuentoLinea = (cantidad * cantidadbruta * porcendescuento) / 100
@@ -548,7 +555,7 @@ Partial Public Class Pedidos
                                     cantidadbruta = dtDetalle.Rows(xc).Item("precioventabruto")
                                     cantidad = dtDetalle.Rows(xc).Item("Cantidad")
                                     porctivaxiva = dtDetalle.Rows(xc).Item("PorIva")
-                                    porcendescuento = dtDetalle.Rows(xc).Item("PorDesc")
+                                    porcendescuento = porcendescuentolinea
                                     totaldescuento = (cantidadbruta * porcendescuento) / 100
                                     totaldescuento = Math.Round(totaldescuento, canDecimales)
                                     totaldescuentoLinea = (cantidad * cantidadbruta * porcendescuento) / 100
