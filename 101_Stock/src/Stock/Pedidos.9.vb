@@ -175,6 +175,7 @@ Partial Public Class Pedidos
 
         If TextBox5.Text = "" Then
             Mensaje("Tipo de Lista no Existe..")
+            txtFocus.Text = "nolimpia"
             TextBox5.Text = ""
             TextBox5.Focus()
             Exit Sub
