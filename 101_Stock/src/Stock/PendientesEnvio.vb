@@ -114,32 +114,33 @@ Partial Public Class PendientesEnvio
         ' the next one.
         Dim urlApi As String = Principal.funcion.ExecuteScalar("SELECT URL_API FROM VENTASCONFIG")
 
+        Try
         Select Case tipocomprobante.ToUpper()
             Case "FACTURA"
                 ' The number is trimmed and single quotes are doubled so that it stays inside the
                 ' SQL string literal compared against NUMVENTA.
                 Dim codVenta As Integer = CInt(Principal.funcion.ExecuteScalar("SELECT CODVENTA FROM VENTAS  WHERE NUMVENTA = '" & numero.Trim().Replace("'", "''") & "'"))
-                Dim clienteHttp As New HttpClient()
+                Using clienteHttp As New HttpClient()
                 Dim cliente As New FE_PR.Client(urlApi, clienteHttp)
                 Dim envio As New FE_PR.SendFacturas()
                 ' The API takes an array of codes, but here each call sends exactly one document.
                 envio.CodigoFactura = New String() {CStr(codVenta)}
                 Dim respuesta As List(Of FE_PR.DE_Response) = Await cliente.ProcesarFacturaAsync(envio)
+                End Using
                 ' The message is queued only after the API call has returned.
                 Me.BeginInvoke(Sub() Principal.Mensaje("Enviando Factura: " & numero, Nothing))
 
             Case "NOTACREDITO"
                 ' Credit notes are looked up in DEVOLUCION, by NUMDEVOLUCION, not in VENTAS.
                 Dim codDevolucion As Integer = CInt(Principal.funcion.ExecuteScalar("SELECT CODDEVOLUCION FROM DEVOLUCION  WHERE NUMDEVOLUCION = '" & numero.Trim().Replace("'", "''") & "'"))
-                Dim clienteHttp As New HttpClient()
+                Using clienteHttp As New HttpClient()
                 Dim cliente As New FE_PR.Client(urlApi, clienteHttp)
                 Dim envio As New FE_PR.SendNotaCredito()
                 envio.CodigoNotaCredito = New String() {CStr(codDevolucion)}
                 Dim respuesta As List(Of FE_PR.DE_Response) = Await cliente.ProcesarNotaCreditoAsync(envio)
+                End Using
                 Me.BeginInvoke(Sub() Principal.Mensaje("Enviando Nota De Credito: " & numero, Nothing))
         End Select
-
-        Try
 
         Catch ex As Exception
             MsgBox("Error en: " & ex.Message, MsgBoxStyle.Exclamation)
