@@ -66,21 +66,23 @@ Partial Public Class PendientesMercaderias
                         End While
 
                     Catch ex As Exception
+                        Mensaje(ex.Message)
                     Finally
                         dr.Close()
 
                     End Try
-                Catch
-
+                Catch ex As Exception
+                    Mensaje(ex.Message)
                 End Try
 
                 ' This is empty when no numbering row came back or the read threw, since errors in
-                ' the block above end without a message.
+                ' the block above are shown and then end here.
                 If RTrim(TextBox29.Text) = "" Then
                     Mensaje("El comprobante del movimiento no tiene un rango de numero asignado")
                     TextBox29.Tag = 0
                     TextBox29.Text = ""
                     Cancelar()
+                    Exit Sub
                 End If
 
                 'Control de Nro de Serie
@@ -177,6 +179,7 @@ Partial Public Class PendientesMercaderias
             Exit Sub
         End If
 
+        Dim detOriginal As DataTable = detEntrega.Copy()
         For i = 0 To detEntrega.Rows.Count - 1
             'Calcular el monto activo en cada línea de detalle 
             cantidadEntrega = detEntrega.Rows(i).Item("CantidadEntregada")
@@ -210,6 +213,9 @@ Partial Public Class PendientesMercaderias
             If Me.sentEntregaMercaderia.insertar(TextBox1.Text, Principal.EmpCodigo, Principal.SucCodigo, TextBox29.Tag, Principal.UsuCodigo, TextBox30.Text, detEntrega, Principal.IpMaquina, Nuevo,
                                       Val(TextBox29.Text), TextBox31.Text, Val(TextBox32.Tag), Val(TextBox33.Tag), RTrim(TextBox6.Text), TabladeComprobanteCodigo, "0", "", 0, 0, 0, 0, 0, "", Principal.NroVersion, nroserie, iniciovigencia, Principal.SucursalTimbrado, Principal.PuntoExpedicion, 1, 1, 1, 1) = 0 Then
                 Mensaje("El registro no se ha grabado, vuelva a intentarlo")
+                For i = 0 To detOriginal.Rows.Count - 1
+                    detEntrega.Rows(i).ItemArray = detOriginal.Rows(i).ItemArray
+                Next i
                 Exit Sub
             Else
                 ' This forces the next VerificarDatos to reload the browse set.
