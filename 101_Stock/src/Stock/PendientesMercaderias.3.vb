@@ -161,7 +161,7 @@ Partial Public Class PendientesMercaderias
         If TextBox35.Text.Length > 0 Then
             If Not TextBox35.Tag = 0 Then
                 Label57.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox35.Text, EmpCodigo, True)
-                If TextBox35.Text = "" Then
+                If Label57.Text = "" Then
                     Mensaje("Este comprobante no tiene un rango de numero asignado")
                     TextBox35.Tag = 0
                     TextBox35.Text = ""
@@ -513,7 +513,7 @@ Partial Public Class PendientesMercaderias
             Mensaje("Codigo no existe...Verifique!!!")
             TextBox17.Focus()
         Else
-            Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "NUMSUCURSAL", TextBox17.Tag, EmpCodigo, True)
+            Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", TextBox17.Tag, EmpCodigo, True)
         End If
     End Sub
 
@@ -697,8 +697,10 @@ Partial Public Class PendientesMercaderias
                 ' key the dialog returns is a branch number. That is why both lookups below search
                 ' by NUMSUCURSAL. Text gets the number and Tag gets the matching CODSUCURSAL.
                 buscar_tabla("SUCURSAL", "CODSUCURSAL", "NUMSUCURSAL", "DESSUCURSAL")
-                TextBox8.Text = sentFuncion.Descripcion_Tabla("NUMSUCURSAL", "SUCURSAL", "NUMSUCURSAL", Campo_clave_tablas, EmpCodigo, True)
-                TextBox8.Tag = sentFuncion.Descripcion_Tabla("CODSUCURSAL", "SUCURSAL", "NUMSUCURSAL", Campo_clave_tablas, EmpCodigo, True)
+                If Campo_clave_tablas <> "0" Then
+                    TextBox8.Text = sentFuncion.Descripcion_Tabla("NUMSUCURSAL", "SUCURSAL", "NUMSUCURSAL", Campo_clave_tablas, EmpCodigo, True)
+                    TextBox8.Tag = sentFuncion.Descripcion_Tabla("CODSUCURSAL", "SUCURSAL", "NUMSUCURSAL", Campo_clave_tablas, EmpCodigo, True)
+                End If
             End If
         End If
         If keyAscii = 0 Then
