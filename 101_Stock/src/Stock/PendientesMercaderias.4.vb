@@ -56,7 +56,7 @@ Partial Public Class PendientesMercaderias
       Function validaciones() As Boolean
 
 
-        If TextBox14.Text.Trim.Length <> 0 And TextBox15.Text.Trim.Length <> 0 Then
+        If TextBox14.Text.Trim.Length <> 0 And TextBox15.Text.Trim.Length <> 0 And TextBox15.Text.Trim <> "0" Then
             If IsNumeric(TextBox14.Text) And IsNumeric(TextBox15.Text) Then
                 If Val(TextBox14.Text) > Val(TextBox15.Text) Then
                     MENSAJE("El Hasta no puede ser menor al desde. Favor Verifique....")
@@ -72,7 +72,7 @@ Partial Public Class PendientesMercaderias
             End If
         End If
 
-        If TextBox16.Text.Trim.Length <> 0 And TextBox18.Text.Trim.Length <> 0 Then
+        If TextBox16.Text.Trim.Length <> 0 And TextBox18.Text.Trim.Length <> 0 And TextBox18.Text.Trim <> "0" Then
             If IsNumeric(TextBox16.Text) And IsNumeric(TextBox18.Text) Then
                 If Val(TextBox16.Text) > Val(TextBox18.Text) Then
                     MENSAJE("El Hasta no puede ser menor al desde. Favor Verifique....")
@@ -284,7 +284,7 @@ Partial Public Class PendientesMercaderias
             Label23.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox21.Text, Principal.EmpCodigo, True)
         End If
 
-        cmdGrabar.Enabled = True
+        cmdGrabar.Enabled = False
 
     End Sub
 
