@@ -140,9 +140,8 @@ Partial Public Class PendientesMercaderias
                 ' A zero delivery leaves the row untouched.
                 If cantEntrega > 0 Then
                     detEntrega.Rows(Linea - 1)("CantidadEntregada") += cantEntrega
-                    ' Reads TotalEntrega before the next line overwrites it, so these two
-                    ' assignments must stay in this order.
-                    detEntrega.Rows(Linea - 1)("Pendientes") = cantVendida - (detEntrega.Rows(Linea - 1)("TotalEntrega") - cantEntregada)
+                    ' Pending uses the same total that the next line stores in TotalEntrega.
+                    detEntrega.Rows(Linea - 1)("Pendientes") = cantVendida - (cantEntregada + cantEntrega)
                     detEntrega.Rows(Linea - 1)("TotalEntrega") = cantEntregada + cantEntrega
                 End If
             End If
