@@ -131,7 +131,7 @@ Partial Public Class PendientesMercaderias
 
 	Columna = New DataGridTextBoxColumn()
 	Columna.MappingName = "DesSucursal"		    ' Titulo de la Columna
-	Columna.HeaderText = "Codigo"         	' Titulo de la Cabecera
+	Columna.HeaderText = "Sucursal"         	' Titulo de la Cabecera
 	Columna.Width = 100	                          ' Ancho de la Columna
 	MisColumnas.GridColumnStyles.Add(Columna)
 
@@ -144,13 +144,13 @@ Partial Public Class PendientesMercaderias
 
 	Columna = New DataGridTextBoxColumn()
 	Columna.MappingName = "FechaEntrega"		    ' Titulo de la Columna
-	Columna.HeaderText = "Descripción"         	' Titulo de la Cabecera
+	Columna.HeaderText = "Fecha"         	' Titulo de la Cabecera
 	Columna.Width = 98                              	' Ancho de la Columna
 	MisColumnas.GridColumnStyles.Add(Columna)
 
 	Columna = New DataGridTextBoxColumn()
 	Columna.MappingName = "CantidadEntregada"		    ' Titulo de la Columna
-	Columna.HeaderText = "Cant.Venta"       	    ' Titulo de la Cabecera
+	Columna.HeaderText = "Cant.Entregada"       	    ' Titulo de la Cabecera
 	Columna.Width = 110                              	' Ancho de la Columna
 	Columna.Alignment = HorizontalAlignment.Right
 	MisColumnas.GridColumnStyles.Add(Columna)
@@ -332,18 +332,18 @@ Partial Public Class PendientesMercaderias
 		Exit Sub
 	End If
 
-	' If either quantity is empty, all three are zeroed together so they stay consistent.
-	If Me.TxtMoneda4.Text = "" Or Me.TxtMoneda2.Text = "" Then
-		Me.TxtMoneda4.Text = 0
-		Me.TxtMoneda2.Text = 0
-		Me.TxtMoneda3.Text = 0
-	End If
-
 	If Me.TxtMoneda2.Text = "" Then
 		Mensaje("Ingrese la candidad entregada")
 		txtFocus.Text = "nolimpia"
 		Me.TxtMoneda2.Focus()
 		Exit Sub
+	End If
+
+	' If either quantity is empty, all three are zeroed together so they stay consistent.
+	If Me.TxtMoneda4.Text = "" Or Me.TxtMoneda2.Text = "" Then
+		Me.TxtMoneda4.Text = 0
+		Me.TxtMoneda2.Text = 0
+		Me.TxtMoneda3.Text = 0
 	End If
 
 
