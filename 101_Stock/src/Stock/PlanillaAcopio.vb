@@ -669,9 +669,17 @@ Partial Public Class PlanillaAcopio
 
 
             If detConci.DefaultView(myPosicion.Row).Item("ACOPIO") = False Then
-                detConci.DefaultView(myPosicion.Row).Item("ACOPIO") = True
-                Me.verificarStockPedidos(detConci.DefaultView(myPosicion.Row).Item("CODPEDIDO"))
+                Dim filaVista As DataRowView = detConci.DefaultView(myPosicion.Row)
+                filaVista.Item("ACOPIO") = True
+                Try
+                    Me.verificarStockPedidos(filaVista.Item("CODPEDIDO"))
+                Catch exStock As Exception
+                    filaVista.Item("ACOPIO") = False
+                    QuitarNoCubiertos(filaVista.Item("CODPEDIDO"))
+                    MsgBox(exStock.ToString)
+                End Try
             Else
+                QuitarNoCubiertos(detConci.DefaultView(myPosicion.Row).Item("CODPEDIDO"))
                 detConci.DefaultView(myPosicion.Row).Item("ACOPIO") = False
             End If
 
@@ -1214,6 +1222,8 @@ Partial Public Class PlanillaAcopio
 
         Else
             Button1.Focus()
+            f2.Dispose()
+            Exit Sub
         End If
         f2.Dispose()
         HabilitarBotones()
@@ -1364,7 +1374,7 @@ Partial Public Class PlanillaAcopio
 
     Private Sub FlatCheckBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FlatCheckBox1.Click
         If FlatCheckBox1.Checked = True Then
-            detConci.DefaultView.RowFilter = "ACOPIO = 1 "
+            detConci.DefaultView.RowFilter = "ACOPIO = True "
         Else
             detConci.DefaultView.RowFilter = ""
         End If
@@ -1437,6 +1447,7 @@ Partial Public Class PlanillaAcopio
             cantidadpedido = dtta.Rows(lin).Item("CANTIDADPEDIDO")
             dr = SentAcopio.Producto_Sucursal(codproducto, TextBox2.Tag)
             observacion = ""
+            existencia = 0
             While dr.Read
                 existencia = dr.Item("cantidad")
                 If existencia = 0 And STOCKNEGATIVO = 0 Then
@@ -1491,6 +1502,13 @@ Partial Public Class PlanillaAcopio
         detNoCubierto.Rows(filas - 1)("estado") = 0
         detNoCubierto.Rows(filas - 1)("observacion") = observacion
 
+    End Sub
+
+    Private Sub QuitarNoCubiertos(ByVal codpedido As String)
+        Dim filaNc As DataRow
+        For Each filaNc In detNoCubierto.Select("CodPedido = " & codpedido)
+            detNoCubierto.Rows.Remove(filaNc)
+        Next
     End Sub
 
     Private Sub MakeTableNoCubierto()
