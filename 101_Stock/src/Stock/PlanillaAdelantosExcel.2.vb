@@ -302,6 +302,7 @@ Partial Public Class PlanillaAdelantosExcel
         Call Limpiar()
         Call LimpiarDetalle()
         Call Configuraciones()
+        CargarDatos = True
         Call HabilitarBotones()
         cmdNuevo.Focus()
         DgDetalle2.Visible = False
@@ -353,10 +354,10 @@ Partial Public Class PlanillaAdelantosExcel
             End If
 
         Next
-        ' Insertar receives Fecha4.Text. It is taken from the row at index 1 and is set here only
-        ' when at least two detail rows exist.
-        If dtDetalle.Rows.Count > 1 Then
-            Fecha4.Text = CStr(dtDetalle.Rows(1).Item("FechaAdelanto"))
+        ' Insertar receives Fecha4.Text. It is taken from the row at index 0 and is set here only
+        ' when at least one detail row exists.
+        If dtDetalle.Rows.Count > 0 Then
+            Fecha4.Text = CStr(dtDetalle.Rows(0).Item("FechaAdelanto"))
         End If
         ' puntero counts only the rows that passed the duplicate check. Zero means every imported
         ' entry is already on file, and the grid is left as it was.
@@ -513,6 +514,7 @@ Partial Public Class PlanillaAdelantosExcel
         End If
 
         Call HabilitarBotones()
+        LinkLabel1.Enabled = False
         cmdNuevo.Focus()
         ' Marks dtCodigo as stale, so the next navigation reloads it.
         CargarDatos = True
