@@ -146,6 +146,7 @@ Partial Public Class PlanillaAdelantosExcel
                             dtDetalle.Rows(ht.Row).Item("ModificoUsuario") = "SI"
                         End If
                     Catch ex As Exception
+                        Throw
                     End Try
 
                     ' Grid selection mirrors the payment flags: every row with any method marked
@@ -202,7 +203,7 @@ Partial Public Class PlanillaAdelantosExcel
                     ' Both sides are trimmed, so padding differences do not block a match. Only
                     ' the first match is used; with no match, the first grid is left unchanged.
                     If LTrim(Numero.Trim) = LTrim(dtDetalle.Rows(i - 1).Item("Comprobante")).Trim Then
-                        dgdetalle.Select(i)
+                        dgdetalle.Select(i - 1)
                         ' i runs from 1, so linea gets the 1-based line number that EliminarLinea
                         ' expects.
                         linea = i
@@ -280,7 +281,7 @@ Partial Public Class PlanillaAdelantosExcel
 
         newTableStyle.MappingName = "dtDetalle"
         newTableStyle.AlternatingBackColor = Color.Wheat
-        newTableStyle.AllowSorting = True
+        newTableStyle.AllowSorting = False
         ' Cells cannot be edited in place, so the payment flags change only through
         ' dgDetalle_MouseUp.
         newTableStyle.ReadOnly = True : ' No permite modificar
