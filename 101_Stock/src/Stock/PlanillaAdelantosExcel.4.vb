@@ -220,8 +220,8 @@ Partial Public Class PlanillaAdelantosExcel
         Dim ActualizaFila As Integer
         MakeTableDetalle.MakeDataSetServicioFennobex()
         If dtDuplicado.Rows.Count <> 0 Then
-            DgDetalle2.DataSource = dtDetalle
-            ActualizaFila = dtDetalle.Rows.Count - 1
+            DgDetalle2.DataSource = dtDuplicado
+            ActualizaFila = dtDuplicado.Rows.Count - 1
             Dim aCell As New DataGridCell(ActualizaFila, 0)
             DgDetalle2.CurrentCell = aCell
         Else
@@ -397,7 +397,7 @@ Partial Public Class PlanillaAdelantosExcel
     Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
 
         ' Val reads only the leading digits, so text such as "3a" is taken as 3.
-        If Val(TextBox1.Text) > 12 Or Val(TextBox1.Text) < 0 Then
+        If Val(TextBox1.Text) > 12 Or (TextBox1.Text <> "" And Val(TextBox1.Text) < 1) Then
             Mensajes("Debe ser un mes válido !!!")
             TextBox1.Focus()
         End If
@@ -624,7 +624,7 @@ Partial Public Class PlanillaAdelantosExcel
         End If
 
         If KeyAscii = 42 Then
-            Mensaje((Fecha1.Mensaje), Nothing)
+            Mensaje((Fecha2.Mensaje), Nothing)
         End If
     End Sub
 
