@@ -55,10 +55,10 @@ Partial Public Class PlanillaAdelantosExcel
                                 Mensajes("El Agente ya esta en la siguiente Operación")
                                 Exit Sub
                             Else
-                                ' The agent joins the existing later operation. CLng throws on
-                                ' text that is not a number, unlike the Val used in the lookup
+                                ' The agent joins the existing later operation. The operation
+                                ' number is read through Val, the same as in the lookup
                                 ' above.
-                                If ImportarExtractoCuenta.InsertarSubDetalle(EmpCodigo, UsuCodigo, CLng(TextBox3.Text), TextBox1.Text, TextBox2.Text, dtDetalle, Fecha1.Text, Fecha2.Text, Codigoagente, cod_operacion_existente) = True Then
+                                If ImportarExtractoCuenta.InsertarSubDetalle(EmpCodigo, UsuCodigo, CLng(Val(TextBox3.Text)), TextBox1.Text, TextBox2.Text, dtDetalle, Fecha1.Text, Fecha2.Text, Codigoagente, cod_operacion_existente) = True Then
                                     Mensajes("Registro guardado correctamente")
                                 Else
                                     Mensajes("El registro no se ha guardado")
@@ -71,7 +71,7 @@ Partial Public Class PlanillaAdelantosExcel
 
                             ' No later operation exists yet, so a new one is created for this
                             ' agent.
-                            If ImportarExtractoCuenta.InsertarSubPlanilla(EmpCodigo, UsuCodigo, CLng(TextBox3.Text), TextBox1.Text, TextBox2.Text, dtDetalle, Fecha1.Text, Fecha2.Text, Codigoagente) = True Then
+                            If ImportarExtractoCuenta.InsertarSubPlanilla(EmpCodigo, UsuCodigo, CLng(Val(TextBox3.Text)), TextBox1.Text, TextBox2.Text, dtDetalle, Fecha1.Text, Fecha2.Text, Codigoagente) = True Then
                                 Mensajes("Registro guardado correctamente")
                             Else
                                 Mensajes("El registro no se ha guardado")
