@@ -14,6 +14,8 @@ Partial Public Class PlanillaOrdenTrabajo
     Private SentImportarExtracto As New SentOTFennobex.Orden
     Dim directorio As String = ""
     Dim Archivos As OpenFileDialog
+    Dim HojasLibro As New System.Collections.ArrayList
+    Dim ImportacionFallida As Boolean
     Public dtExtractoCuenta As New DataTable
     Public Orden As String
     Public CONT As Integer
@@ -282,8 +284,13 @@ Partial Public Class PlanillaOrdenTrabajo
             Dim subprocesoD As New Threading.Thread(AddressOf Me.LeerOtroT)
             ' Join makes the read synchronous. The form waits until Excel has listed the sheets,
             ' so the combo is filled before it takes focus below.
+            HojasLibro.Clear()
             subprocesoD.Start()
             subprocesoD.Join()
+            Me.FlatComboBox1.Items.AddRange(HojasLibro.ToArray())
+            ' The combo is Sorted, so index 0 is the alphabetically first sheet name, not the first
+            ' sheet of the workbook.
+            If Me.FlatComboBox1.Items.Count > 0 Then Me.FlatComboBox1.SelectedIndex = 0
             Me.Refresh()
             'Fin subproceso
 
@@ -323,10 +330,10 @@ Partial Public Class PlanillaOrdenTrabajo
         Dim xlHoja As Object
         Dim NombreHoja As Integer
 
-        Me.Refresh()
         ' Each call starts its own Excel instance through late-bound COM, which needs Excel
         ' installed, and Quit below ends it. DisplayAlerts False keeps Excel from prompting,
         ' including about the open workbook when it quits.
+        On Error GoTo Err_Renamed
         xlApp = CreateObject("Excel.Application")
         With xlApp
             .DisplayAlerts = False
@@ -336,7 +343,7 @@ Partial Public Class PlanillaOrdenTrabajo
             For NombreHoja = 1 To .Worksheets.Count
                 xlHoja = .Sheets(NombreHoja)
                 xlHoja.Select()
-                Me.FlatComboBox1.Items.Add(xlHoja.Name)
+                HojasLibro.Add(xlHoja.Name)
 
 
             Next
@@ -346,10 +353,6 @@ Partial Public Class PlanillaOrdenTrabajo
 
         xlHoja = Nothing
         xlApp = Nothing
-
-        ' The combo is Sorted, so index 0 is the alphabetically first sheet name, not the first
-        ' sheet of the workbook.
-        Me.FlatComboBox1.SelectedIndex = 0
 
         Exit Sub
 Err_Renamed:
@@ -427,11 +430,11 @@ Err_Renamed:
         Dim Orden As Int64 = Principal.funcion.Maximo("CODOPERACION", "IMPORTARDATOS") + 1
 
         dt.Clear()
-        ' Importar runs before the Try, so only failures in the row loop reach the message box
+        ' Importar runs inside the Try, so a workbook that cannot be read reaches the message box
         ' below. Replacing dt means the Clear above acts on a table that is then dropped.
-        dt = SentImportarExtracto.Importar(libro, hoja, rango)
-
         Try
+            dt = SentImportarExtracto.Importar(libro, hoja, rango)
+
             If dt.Rows.Count > 0 Then
                 ' The imported table must have at least 30 columns because Item(29) is read. With
                 ' fewer, the first row throws before anything is added, and the Catch shows the
@@ -614,6 +617,8 @@ Err_Renamed:
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ImportacionFallida = True
+            dtExtractoCuenta.Rows.Clear()
         End Try
     End Sub
 
@@ -670,12 +675,16 @@ Err_Renamed:
     Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
         Me.directorio = TextBox1.Text
 
-        ' Leaving the path box lists the sheets of the typed workbook. The list is not cleared
-        ' first, so names from an earlier read remain.
+        ' Leaving the path box lists the sheets of the typed workbook. The list is cleared
+        ' first, so only sheets of the current workbook appear.
         If Me.directorio <> "" Then
+            Me.FlatComboBox1.Items.Clear()
             Dim subprocesoD As New Threading.Thread(AddressOf Me.LeerOtroT)
+            HojasLibro.Clear()
             subprocesoD.Start()
             subprocesoD.Join()
+            Me.FlatComboBox1.Items.AddRange(HojasLibro.ToArray())
+            If Me.FlatComboBox1.Items.Count > 0 Then Me.FlatComboBox1.SelectedIndex = 0
             Me.Refresh()
             'Fin subproceso
 
@@ -704,6 +713,7 @@ Err_Renamed:
                 Dim subprocesoD As New Threading.Thread(AddressOf Me.LeerArchivoT)
 
                 'Lanzamos el subproceso
+                ImportacionFallida = False
                 subprocesoD.Start()
                 ' Join ensures dtExtractoCuenta is complete before the dialog reports OK and
                 ' closes, so a caller can read it right after.
@@ -712,7 +722,7 @@ Err_Renamed:
 
                 Me.TextBox1.Text = ""
                 Me.FlatComboBox1.Items.Clear()
-                DialogResult = DialogResult.OK
+                If Not ImportacionFallida Then DialogResult = DialogResult.OK
 
                 Me.Close()
 
