@@ -11,8 +11,8 @@ Partial Public Class PlanillaOrdenTrabajoExcel
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
                     BottomRightColor.ColorChanged, TopLeftColor.ColorChanged
         Me.Refresh()
-        ' The colour name is stored so that Configuraciones can restore it with Color.FromName
-        ' when the form is next opened.
+        ' The colour name is stored so that Configuraciones can restore it, by name or by its hex
+        ' value, when the form is next opened.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -75,14 +75,23 @@ Partial Public Class PlanillaOrdenTrabajoExcel
                 End If
 
                 If ElementoXML.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    Me.TopLeftColor.Color = Color.FromName(ElementoXML.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = LeerColor(ElementoXML.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If ElementoXML.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    Me.BottomRightColor.Color = Color.FromName(ElementoXML.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = LeerColor(ElementoXML.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
+
+    Private Function LeerColor(ByVal Nombre As String) As Color
+        Dim C As Color = Color.FromName(Nombre)
+        Dim Argb As Integer
+        If Not C.IsKnownColor AndAlso Integer.TryParse(Nombre, Globalization.NumberStyles.HexNumber, Nothing, Argb) Then
+            C = Color.FromArgb(Argb)
+        End If
+        Return C
+    End Function
 
     Private Sub _Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         'Configuraciones del form
@@ -305,6 +314,7 @@ Partial Public Class PlanillaOrdenTrabajoExcel
         ' dtDetalle is not cleared here, so repeated imports append and keep numbering from the
         ' current count.
         dsDetalle = frm.dtExtractoCuenta
+        frm.Dispose()
 
 
         For f As Integer = 0 To dsDetalle.Rows.Count - 1
