@@ -205,6 +205,7 @@ Partial Public Class PlanillaOrdenTrabajoExcel
             dtForPago = ImportarExtractoCuenta.DsFormaPago(CStr(dtExtracto.Rows(i).Item("agecod")), CStr(Fecha1.Text), CStr(Fecha2.Text))
 
             Dim i2 As Integer
+            mnpda2 = 0
             Try
                 ' Every row starts with all payment flags False, ModificoUsuario "NO" and
                 ' adelsistema "0" before the recorded payments are applied.
@@ -272,7 +273,7 @@ Partial Public Class PlanillaOrdenTrabajoExcel
                 mnpda2 = dtDetalle.Rows(codseq - 1).Item("adelsistema")
 
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
 
             ' Flags from the extract can only turn a flag on. They never clear one set by the
