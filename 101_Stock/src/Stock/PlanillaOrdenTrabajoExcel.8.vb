@@ -131,8 +131,8 @@ Partial Public Class PlanillaOrdenTrabajoExcel
             dtDetalle.Rows(valcant - 1).Item("ModificoUsuario") = "NO"
             dtf.Rows.Clear()
             dtf = ImportarExtractoCuenta.DsFormaPago(dtad.Rows(i).Item("agecod"), Fecha1.Text, Fecha2.Text)
-            ' Any exception in this block is swallowed, and the row keeps whatever columns were
-            ' already set.
+            ' An exception in this block is shown, and the row's flags and advance go back to
+            ' False and 0.
             Try
                 ' The flags are reset before the payment rows are read. The dtad checks after the
                 ' Try can only turn a flag on, never off.
@@ -144,6 +144,7 @@ Partial Public Class PlanillaOrdenTrabajoExcel
                 dtDetalle.Rows(valcant - 1).Item("REC") = False
                 dtDetalle.Rows(valcant - 1).Item("ModificoUsuario") = "NO"
                 dtDetalle.Rows(valcant - 1).Item("adelsistema") = "0"
+                totalDescuento = 0
                 If dtf.Rows.Count > 0 Then
                     ' Each matching payment row assigns rather than adds its IMPORTE, so with two
                     ' rows of the same type the last one wins. MNPDA and REC both write pagoefe.
@@ -183,10 +184,15 @@ Partial Public Class PlanillaOrdenTrabajoExcel
                     Next
                 End If
                 ' totalDescuento is "0" unless an ANTCO payment exists. It is declared outside the
-                ' loop, so if the block throws before here it keeps the previous agent's value.
+                ' loop, so it is reset to 0 above and again if the block throws.
                 totalDescuento = dtDetalle.Rows(valcant - 1).Item("adelsistema")
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+                totalDescuento = 0
+                dtDetalle.Rows(valcant - 1).Item("adelsistema") = "0"
+                For Each flag As String In New String() {"DB", "MNPDA", "CHEMI", "CHPDA", "DBSU", "REC"}
+                    dtDetalle.Rows(valcant - 1).Item(flag) = False
+                Next
             End Try
             If dtad.Rows(i).Item("DB") = 1 Then dtDetalle.Rows(valcant - 1).Item("DB") = True
             If dtad.Rows(i).Item("MNPDA") = 1 Then dtDetalle.Rows(valcant - 1).Item("MNPDA") = True
@@ -279,8 +285,8 @@ Partial Public Class PlanillaOrdenTrabajoExcel
             DgDetalle2.TableStyles.Clear()
             DgDetalle2.DataSource = Nothing
         Else
-            DgDetalle2.DataSource = dtDetalle
-            Dim dg1 As New DataGridCell(dtDetalle.Rows.Count - 1, 0)
+            DgDetalle2.DataSource = dtDuplicado
+            Dim dg1 As New DataGridCell(dtDuplicado.Rows.Count - 1, 0)
             DgDetalle2.CurrentCell = dg1
         End If
         ' AgregarNuevoDetalle runs in both branches, whether or not there are duplicates.
