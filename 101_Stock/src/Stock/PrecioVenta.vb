@@ -617,7 +617,7 @@ Partial Public Class PrecioVenta
         Else
             Me.CheckBox1.Checked = True
             Me.TxtMoneda3.Visible = True
-            Me.Label15.Visible = False
+            Me.Label15.Visible = True
         End If
         Me.TextBox1.DataBindings.Clear()
         Me.TextBox2.DataBindings.Clear()
@@ -659,7 +659,7 @@ Partial Public Class PrecioVenta
         Else
             Me.CheckBox1.Checked = True
             Me.TxtMoneda3.Visible = True
-            Me.Label15.Visible = False
+            Me.Label15.Visible = True
         End If
         Me.TextBox1.DataBindings.Clear()
         Me.Label2.DataBindings.Clear()
@@ -948,7 +948,7 @@ Partial Public Class PrecioVenta
             f.lblMensaje.Text = "El precio del producto '" & Me.TextBox1.Text & "' para '" & Me.Label12.Text.Trim & "' ya existe. Desea modificarlo?"
             f.ShowDialog()
             If f.DialogResult = Windows.Forms.DialogResult.Yes Then
-                If sentPrecioVenta.Modificar(Principal.EmpCodigo, TextBox2.Tag, TextBox1.Tag, TextBox3.Tag, TextBox4.Tag, TextBox5.Tag, Me.TxtMoneda1.TxtMonedaBase, UsuCodigo, Me.enoferta, 0) Then
+                If sentPrecioVenta.Modificar(Principal.EmpCodigo, TextBox2.Tag, TextBox1.Tag, TextBox3.Tag, TextBox4.Tag, TextBox5.Tag, Me.TxtMoneda1.TxtMonedaBase, UsuCodigo, Me.Cohef, Me.enoferta) Then
                     Mensaje("Se ha modificado correctamente el Precio")
                 Else
                     Mensaje("Ha ocurrido un error al tratar de modificar Precio")
@@ -957,7 +957,7 @@ Partial Public Class PrecioVenta
             f.Dispose()
             Exit Sub
         End If
-        If sentPrecioVenta.Insertar(Principal.EmpCodigo, TextBox1.Tag, TextBox2.Tag, TextBox3.Tag, TextBox4.Tag, TextBox5.Tag, Me.TxtMoneda1.TxtMonedaBase, UsuCodigo, Me.enoferta, 0) Then
+        If sentPrecioVenta.Insertar(Principal.EmpCodigo, TextBox1.Tag, TextBox2.Tag, TextBox3.Tag, TextBox4.Tag, TextBox5.Tag, Me.TxtMoneda1.TxtMonedaBase, UsuCodigo, Me.Cohef, Me.enoferta) Then
             Mensaje("Se ha guardado correctamente el Precio")
         Else
             Mensaje("Ha ocurrido un error al tratar de guardar el Precio")
@@ -1109,8 +1109,9 @@ Partial Public Class PrecioVenta
 #Region "CargarGrilla"
     Private Sub CargarGrilla()
         Dim precio, pivaproducto, pporcentaje, pprecioconiva, pprecio, preciouss, precioreales As Decimal
-        ' The grid only loads while it is visible and a product code is entered. Otherwise ds and
-        ' dtprecio keep whatever they held before.
+        Dim ds As DataSet
+        ' The grid only loads while it is visible and a product code is entered. Otherwise
+        ' dtprecio keeps whatever it held before.
         If dGdetalle.Visible = True And Me.TextBox1.Text <> "" Then
             DGStyle()
             ' Default tax and currency are read again on every load, so TxtMoneda22, TxtMoneda2
@@ -1120,6 +1121,7 @@ Partial Public Class PrecioVenta
             ds = sentPrecioVenta.CargarPrecio(Me.TextBox1.Tag, 0, Principal.EmpCodigo, 0)
             dGdetalle.DataSource = ds.Tables("Table")
             Me.dtprecio = ds.Tables("Table")
+            If Not Me.dtprecio.Columns.Contains("preciobase") Then Me.dtprecio.Columns.Add("preciobase", Me.dtprecio.Columns("precioventa").DataType)
             Dim i As Integer
             Dim m As String
             ' The loop is 1-based, so every row access uses i - 1.
@@ -1167,9 +1169,10 @@ Partial Public Class PrecioVenta
                     pprecio = Math.Round(pprecioconiva * precioreales / preciouss, Me.candecimales)
                 End If
 
-                ' The computed value overwrites precioventa in the table bound to the grid. The
-                ' grid, dGdetalle_MouseUp and cmdgenerar_Click therefore all see the converted
-                ' price with tax, not the stored one.
+                ' The price with tax in the row's own currency is kept in preciobase, and the
+                ' computed value overwrites precioventa in the table bound to the grid, so the
+                ' grid shows the converted price with tax.
+                Me.dtprecio.Rows(i - 1).Item("preciobase") = pprecioconiva
                 Me.dtprecio.Rows(i - 1).Item("precioventa") = pprecio
                 pprecio = 0
             Next
@@ -1353,8 +1356,9 @@ Partial Public Class PrecioVenta
             ' DecimalMoneda reads TextBox4.Tag, so it must run after the currency Tag above is set
             ' and before the price is written.
             DecimalMoneda()
-            ' Column 5 holds the value computed in CargarGrilla, already with tax and converted.
-            TxtMoneda1.Text = dGdetalle.Item(myHitTestInfo.Row, 5)
+            ' Column 5 holds the value computed in CargarGrilla, already with tax and converted,
+            ' so the price with tax in the row's own currency is read from preciobase.
+            TxtMoneda1.Text = Me.dtprecio.DefaultView(myHitTestInfo.Row).Item("preciobase")
             TxtMoneda1.TextoSQL(TxtMoneda1.Text)
             ' While on offer, the offer box mirrors the selected price.
             If Me.CheckBox1.Checked = True Then
@@ -1435,8 +1439,8 @@ Partial Public Class PrecioVenta
 
     ''' <summary>
     ''' This fires whenever Checked changes, including from Limpiar, AsignarDataBinds and
-    ''' AsignarDataBindsBuscar. Unchecking therefore always writes oferta 0 through
-    ''' MODIFICAR_PRODUCTO for TextBox1.Tag.
+    ''' AsignarDataBindsBuscar. Only an uncheck made by the user, with the box focused, writes
+    ''' oferta 0 through MODIFICAR_PRODUCTO for TextBox1.Tag.
     ''' </summary>
     Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
         If Me.CheckBox1.Checked = True Then
@@ -1451,8 +1455,10 @@ Partial Public Class PrecioVenta
             Me.TxtMoneda3.Visible = False
             Me.TxtMoneda3.Text = ""
             Me.enoferta = 0
-            If Not sentPrecioVenta.MODIFICAR_PRODUCTO(Me.TextBox1.Tag, Me.enoferta) Then
-                Mensaje("Producto no modificado")
+            If Me.CheckBox1.Focused Then
+                If Not sentPrecioVenta.MODIFICAR_PRODUCTO(Me.TextBox1.Tag, Me.enoferta) Then
+                    Mensaje("Producto no modificado")
+                End If
             End If
         End If
     End Sub
@@ -1509,8 +1515,8 @@ Partial Public Class PrecioVenta
             Me.Mensaje("Debe indicar al menos un talle de producto a generar")
             Exit Sub
         End If
-        ' dtprecio is the grid's table, so the prices copied are the converted values with tax
-        ' shown in the grid.
+        ' dtprecio is the grid's table. The prices copied are the ones with tax in each row's
+        ' own currency, kept in preciobase.
         If Me.dtprecio.Rows.Count <= 0 Then Exit Sub
         For f As Integer = 0 To Me.dtprecio.Rows.Count - 1
             ' The form fields are overwritten on every row, because GrabarPrecioGenerado reads its
@@ -1530,7 +1536,7 @@ Partial Public Class PrecioVenta
             Me.Label14.Text = Me.dtprecio.Rows(f).Item("desprioridad")
 
             Me.DecimalMoneda()
-            Me.TxtMoneda1.Text = Me.dtprecio.Rows(f).Item("precioventa")
+            Me.TxtMoneda1.Text = Me.dtprecio.Rows(f).Item("preciobase")
             Me.TxtMoneda1.TextoSQL(Me.TxtMoneda1.Text)
             If Me.CheckBox1.Checked = True Then
                 Me.TxtMoneda3.Text = Me.TxtMoneda1.TxtMonedaBase
