@@ -274,6 +274,10 @@ Partial Public Class Precios
             AsignarDataBinds()
             CargarDatos = False
             Cargar = True
+            Cargarproducto = True
+            Cargarcliente = True
+            Cargarprioridad = True
+            Cargarmoneda = True
         End If
     End Sub
     ''' <summary>
@@ -434,36 +438,36 @@ Partial Public Class Precios
 
     ''' <summary>
     ''' Checks run in screen order and stop at the first failure, leaving the form in edit mode with
-    ''' focus on the offending box. Branch and product are tested by Tag (the resolved key), the
-    ''' others only by text.
+    ''' focus on the offending box. Each box is tested by its text and by its Tag (the resolved
+    ''' key).
     ''' </summary>
     Sub Grabar()
 
-        If TextBox1.Tag = 0 Then
+        If TextBox1.Text = "" OrElse TextBox1.Tag = 0 Then
             Mensaje("Ingrese código de Sucursal")
             TextBox1.Focus()
             Exit Sub
         End If
 
-        If TextBox2.Tag = 0 Then
+        If TextBox2.Text = "" OrElse TextBox2.Tag = 0 Then
             Mensaje("Ingrese Código del Producto")
             TextBox2.Focus()
             Exit Sub
         End If
 
-        If TextBox3.Text = "" Then
+        If TextBox3.Text = "" OrElse TextBox3.Tag = 0 Then
             Mensaje("Ingrese tipo de Cliente")
             TextBox3.Focus()
             Exit Sub
         End If
 
-        If TextBox4.Text = "" Then
+        If TextBox4.Text = "" OrElse TextBox4.Tag = 0 Then
             Mensaje("Ingrese Prioridad")
             TextBox4.Focus()
             Exit Sub
         End If
 
-        If TextBox5.Text = "" Then
+        If TextBox5.Text = "" OrElse TextBox5.Tag = 0 Then
             Mensaje("Ingrese Moneda")
             TextBox5.Focus()
             Exit Sub
@@ -521,6 +525,7 @@ Partial Public Class Precios
         End If
 
         TextBox2.ReadOnly = False
+        GroupBox1.Enabled = False
 
 
         HabilitarBotones()
@@ -582,6 +587,7 @@ Partial Public Class Precios
                 Mensaje("Registro No Eliminado")
             End If
         End If
+        frmMens.Dispose()
     End Sub
     ''' <summary>
     ''' VerificarDatos runs first so a pending reload happens before the position moves.
@@ -1034,7 +1040,7 @@ Partial Public Class Precios
                 Mensaje("Codigo no existe...Verifique!!!")
                 TextBox1.Focus()
             Else
-                Label7.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "NUMSUCURSAL", TextBox1.Tag, EmpCodigo)
+                Label7.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", TextBox1.Tag, EmpCodigo)
             End If
         End If
     End Sub
@@ -1049,7 +1055,7 @@ Partial Public Class Precios
             TextBox2.Tag = sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox2.Text.Trim, EmpCodigo, "")
             If TextBox2.Tag = 0 Then
                 Mensaje("Codigo no existe...Verifique!!!")
-                TextBox3.Focus()
+                TextBox2.Focus()
             Else
                 Label8.Text = sentFuncion.Descripcion_Tabla("DESPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox2.Text.Trim, EmpCodigo)
             End If
