@@ -355,12 +355,14 @@ Partial Public Class PresupuestoLordalix
                             ' Setting ort1 to 5 makes the outer loop stop after this pass, because
                             ' it is then raised to 6.
                             ort1 = 5
+                            Exit While
                         End If
                     Case 2
                         If detPrecio.Rows(ort)("CODLISTA") = listaPrecio And detPrecio.Rows(ort)("codmoneda") = Me.TextBox6.Tag Then
                             Me.txtPrecio.Text = detPrecio.Rows(ort)("precioventa")
                             precio = Me.txtPrecio.Text
                             ort1 = 5
+                            Exit While
                         End If
                     Case 3
                         If detPrecio.Rows(ort)("CODLISTA") = listaPrecio And detPrecio.Rows(ort)("codmoneda") = Me.TextBox15.Tag Then
@@ -371,6 +373,7 @@ Partial Public Class PresupuestoLordalix
                             Me.txtPrecio.Text = funcion.Ajuste(((precioventa * TC24) / TC1), canDecimales)
                             precio = Me.txtPrecio.Text
                             ort1 = 5
+                            Exit While
                         End If
                     Case 4
                         If detPrecio.Rows(ort)("CODLISTA") = listaPrecio And detPrecio.Rows(ort)("codmoneda") = Me.TextBox16.Tag Then
@@ -379,6 +382,7 @@ Partial Public Class PresupuestoLordalix
                             Me.txtPrecio.Text = funcion.Ajuste(((precioventa * TC24) / TC1), canDecimales)
                             precio = Me.txtPrecio.Text
                             ort1 = 5
+                            Exit While
                         End If
                     Case 5
                         If detPrecio.Rows(ort)("CODLISTA") = listaPrecio Then
