@@ -460,7 +460,7 @@ Partial Public Class PresupuestoLordalix
                 Volcar2_Click(Nothing, Nothing)
             Next
         Catch ex As Exception
-
+            MsgBox("Error" & vbCrLf & ex.Message)
         End Try
     End Sub
 
