@@ -181,6 +181,7 @@ Partial Public Class PresupuestoLordalix
                 Else
                     If TxtMoneda3.Text = "" Then TxtMoneda3.TextoSQL(1)
                     TxtMoneda4.TextoSQL(0)
+                    precioventalista = 0
                 End If
                 If cmdGrabar.Enabled And TxtMoneda3.Text <> "" Then
                     Dim cantidad As Decimal = CDec(TxtMoneda3.Text)
@@ -189,6 +190,7 @@ Partial Public Class PresupuestoLordalix
                         If precioIngresado < precioventalista Then
                             Principal.Mensaje("El precio ingresado no puede ser menor al precio de lista", WinPopup1)
                             TxtMoneda4.TextoSQL(precioventalista)
+                            precioIngresado = precioventalista
                             TxtMoneda4.Focus()
                         End If
                     End If
@@ -225,6 +227,7 @@ Partial Public Class PresupuestoLordalix
             If cantidad > existencia And Principal.STOCKNEGATIVO = 0 Then
                 Principal.Mensaje("Este producto no tiene suficiente existencia en esta Sucursal", WinPopup1)
                 TxtMoneda3.TextoSQL(existencia)
+                cantidad = existencia
                 TxtMoneda3.Focus()
             End If
             precio = CDec(TxtMoneda4.Text)
@@ -245,6 +248,8 @@ Partial Public Class PresupuestoLordalix
                 porcentajeDescuento = Principal.funcion.TraeImporte("porcencantidad", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
                 txtDescuento.Text = porcentajeDescuento
                 txtDescuento.TextoSQL(txtDescuento.Text)
+            Else
+                txtDescuento.TextoSQL(0)
             End If
         End If
     End Sub
