@@ -54,6 +54,7 @@ Partial Public Class PresupuestoLordalix
                         Mensaje("El precio ingresado no puede ser menor al precio de lista", WinPopup1)
 
                         TxtMoneda4.TextoSQL(precioventalista)
+                        precioventabruto = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
@@ -301,7 +302,7 @@ Partial Public Class PresupuestoLordalix
 
 
         If IsNumeric(txtDescuento.Text.Trim) Then
-            descuentodecimal = CInt(txtDescuento.Text.Trim)
+            descuentodecimal = CDec(txtDescuento.Text.Trim)
         Else
             descuentodecimal = 0
         End If
