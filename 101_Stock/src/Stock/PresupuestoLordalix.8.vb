@@ -197,6 +197,7 @@ Partial Public Class PresupuestoLordalix
         If Linea = 0 Then   'ELIMINAR TODO EL DETALLE
             If MsgBox("¿Desea eliminar todo el detalle?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Venta") = vbYes Then
                 detPresupuesto.Rows.Clear()
+                MakeTotales()
                 dgDetalle.TableStyles.Clear()
                 dgDetalle.DataSource = Nothing
                 txtTipoLista.Enabled = True
@@ -227,9 +228,9 @@ Partial Public Class PresupuestoLordalix
                 EstadoDetalle = 0
                 MakeTotales()
                 If detPresupuesto.Rows.Count = 0 Then
-                    TextBox6.Enabled = True
+                    TextBox6.ReadOnly = False
                 Else
-                    TextBox6.Enabled = False
+                    TextBox6.ReadOnly = True
                 End If
             Else
                 dgDetalle.UnSelect(dgDetalle.CurrentRowIndex)
@@ -463,12 +464,12 @@ Partial Public Class PresupuestoLordalix
             End If
             If txtTipoLista.Text.Trim = "1" Then
                 Dim MaxDescuento As Integer = 0
-                ' Margin bands map to caps: 20–29 allows 5, 30–39 allows 7, and 40 or more allows
-                ' 10. Below 20 the cap stays 0, so any positive discount is refused. Example: a
-                ' margin of 35 accepts a discount of 7 and rejects 8.
-                If PorcentajeUtilidad >= 20 And PorcentajeUtilidad <= 29 Then
+                ' Margin bands map to caps: 20 up to under 30 allows 5, 30 up to under 40 allows 7,
+                ' and 40 or more allows 10. Below 20 the cap stays 0, so any positive discount is
+                ' refused. Example: a margin of 35 accepts a discount of 7 and rejects 8.
+                If PorcentajeUtilidad >= 20 And PorcentajeUtilidad < 30 Then
                     MaxDescuento = 5
-                ElseIf PorcentajeUtilidad >= 30 And PorcentajeUtilidad <= 39 Then
+                ElseIf PorcentajeUtilidad >= 30 And PorcentajeUtilidad < 40 Then
                     MaxDescuento = 7
                 ElseIf PorcentajeUtilidad >= 40 Then
                     MaxDescuento = 10
