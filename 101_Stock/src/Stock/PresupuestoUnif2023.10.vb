@@ -95,10 +95,10 @@ Partial Public Class PresupuestoUnif2023
                         WindowState = FormWindowState.Normal
                     End If
                 End If
-                If tmpNode.Attributes.GetNamedItem("key").Value = "PresupuestoVentaColor1" Then
+                If tmpNode.Attributes.GetNamedItem("key").Value = "PresupuestoVentasColor1" Then
                     TopLeftColor.Color = Color.FromName(tmpNode.Attributes.GetNamedItem("value").Value.ToString())
                 End If
-                If tmpNode.Attributes.GetNamedItem("key").Value = "PresupuestoVentaColor2" Then
+                If tmpNode.Attributes.GetNamedItem("key").Value = "PresupuestoVentasColor2" Then
                     BottomRightColor.Color = Color.FromName(tmpNode.Attributes.GetNamedItem("value").Value.ToString())
                 End If
             End If
@@ -232,12 +232,33 @@ Partial Public Class PresupuestoUnif2023
                     Dim descuentoTotal, descuentoUnitario, cantidad, precioBruto, precioSinIva, montoIva, precioNeto, porcentajeIva, costo, costoConIva, porIva As Decimal
                     Dim codEstado, codProducto As Long
                     Dim sinOferta As Boolean = True
+                    Dim cotizacion As Decimal
+                    If Not Decimal.TryParse(TxtMoneda1.Text, cotizacion) OrElse cotizacion = 0 Then
+                        Mensaje("Debe ingresar la cotización de la moneda")
+                        TxtMoneda1.Focus()
+                        Exit Sub
+                    End If
+                    For i = 0 To detPresupuestoVentas.Rows.Count - 1
+                        codProducto = detPresupuestoVentas.Rows(i)("codproducto")
+                        codEstado = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codProducto, EmpCodigo, True)
+                        If porcen > 0 AndAlso sentFuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", codEstado, EmpCodigo, True) = "OFE" Then
+                            sinOferta = False
+                            Exit For
+                        End If
+                    Next
+                    If Not sinOferta Then
+                        Mensaje("No puede otorgar descuentos, hay productos en oferta")
+                        porcen = 0
+                        TxtMoneda17.Text = "0"
+                        TxtMoneda17.Focus()
+                        Exit Sub
+                    End If
                     For i = 0 To detPresupuestoVentas.Rows.Count - 1
                         codProducto = detPresupuestoVentas.Rows(i)("codproducto")
                         codEstado = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codProducto, EmpCodigo, True)
                         ' A product whose state number is "OFE" stops the whole loop when a
-                        ' discount is set. Rows before it have already been rewritten by this
-                        ' loop.
+                        ' discount is set. Offer rows were already checked before this loop,
+                        ' so no row is rewritten before it.
                         If sentFuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", codEstado, EmpCodigo, True) = "OFE" Then
                             If porcen > 0 Then
                                 sinOferta = False
@@ -290,8 +311,7 @@ Partial Public Class PresupuestoUnif2023
                         End If
                         porIva = detPresupuestoVentas.Rows(i)("PorIva")
                         costo = detPresupuestoVentas.Rows(i)("Costopromedio")
-                        ' A zero or empty TxtMoneda1 makes this line throw, because the division
-                        ' by zero converts to Decimal or the empty text fails to convert.
+                        ' TxtMoneda1 was checked before the loop to hold a non-zero number.
                         costo = sentFuncion.Ajuste(CDec(Convert.ToDouble(costo) * TxtMoneda15.Text / TxtMoneda1.Text), canDecimales)
                         ' For example, a scaled cost of 8000 at 10% VAT gives 8800.
                         costoConIva = costo + costo * porIva / 100
