@@ -148,7 +148,7 @@ Partial Public Class PresupuestoUnif2023
             If Tipoventaneta = 1 Then
                 detPresupuestoVentas.Rows(Linea - 1).Item("precioventabruto") = preciobrutosiva
             Else
-                detPresupuestoVentas.Rows(Linea - 1).Item("precioventabruto") = TxtMoneda4.Text
+                detPresupuestoVentas.Rows(Linea - 1).Item("precioventabruto") = preciobrutosiva
             End If
             detPresupuestoVentas.Rows(Linea - 1).Item("precioventanetoiva") = TxtMoneda4.Text
             detPresupuestoVentas.Rows(Linea - 1).Item("precioventaneto") = precioList
