@@ -174,7 +174,7 @@ Partial Public Class PresupuestoUnif2023
         If TextBox1.Text.Length > 0 Then
             Dim NumPres As Long
             NumPres = TextBox1.Text
-            If sentFuncion.Maximo("CODVENTA", "FACTURAAFECTADA WHERE CODVENTA = " & NumPres & " ") > 0 Then
+            If sentFuncion.Maximo("CODVENTA", "FACTURAAFECTADA WHERE CODVENTA = " & sentFuncion.Maximo("CODVENTAS", "PRESUPUESTOVENTAS WHERE CODPRESUPUESTO = " & NumPres & " ") & " ") > 0 Then
                 Mensaje("Esta venta no se puede anular porque ya tiene cobros aplicados")
             Else
                 Dim frmMensaje As New frmMensaje
