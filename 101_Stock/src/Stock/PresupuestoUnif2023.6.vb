@@ -246,7 +246,7 @@ Partial Public Class PresupuestoUnif2023
         Dim Cadena As String = "-"
         Dim rpta As Integer
         If cmdGrabar.Enabled = True Then
-            If cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod." And TextBox2.ReadOnly = False Then
+            If (cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod.") And TextBox2.ReadOnly = False Then
                 TextBox2.Text = TextBox2.Text.ToUpper
                 Label19.Text = ""
                 If TextBox2.Text <> "" Then
@@ -396,6 +396,7 @@ Partial Public Class PresupuestoUnif2023
                 MonedaPredeterminadaDetalle()
 
                 nomImpresora = ""
+                If cmdGrabar.Text = "&Grabar" Then TextBox4.Text = ""
 
                 Try
 
@@ -542,7 +543,7 @@ Partial Public Class PresupuestoUnif2023
                     Dim ventaNeta As Integer = 0
                     ventaNeta = sentFuncion.Descripcion_Tabla("TIPOVENTANETA", "PRESUPUESTOVENTAS", "codpresupuesto",
                                                                            codpresupuesto, EmpCodigo, True)
-                    If codpresupuesto <> 0 And ventaNeta = 0 Then
+                    If codpresupuesto <> 0 And ventaNeta = 0 And Me.Tipoventaneta = 1 Then
                         Call Mensaje("Esta Presupuesto es de tipo precio bruto")
                         TextBox4.Text = ""
                         TextBox4.Focus()
