@@ -321,7 +321,7 @@ Partial Public Class PresupuestoUnif2023
             ' adds 1000 to IMPORTE.
             For j = 1 To TablaDescuento.Rows.Count
 
-                If detPresupuestoVentas.Rows(i - 1).Item("PorDesc") = TablaDescuento.Rows(j - 1).Item("PORCENTAJEDESCUENTO") Then
+                If j = i Then
                     Ivatemp = CDec(TablaDescuento.Rows(j - 1).Item("IMPORTE"))
                     TablaDescuento.Rows(j - 1).Item("IMPORTE") = Ivatemp + detPresupuestoVentas.Rows(i - 1).Item("Gravada") + detPresupuestoVentas.Rows(i - 1).Item("Exenta")
                 End If
