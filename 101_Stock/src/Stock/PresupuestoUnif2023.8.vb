@@ -130,6 +130,7 @@ Partial Public Class PresupuestoUnif2023
                             Mensaje("Este producto ya está INACTIVO...")
                             TextBox9.Text = ""
                             TextBox9.Focus()
+                            Return
                         End If
                         DecimalCotizacionProducto()
                         TxtMoneda19.TextoSQL(TxtMoneda19.Text)
