@@ -336,7 +336,7 @@ Partial Public Class PresupuestoUnif2023
             cant = "1"
         End If
         Dim valorCant As Decimal
-        If Not Decimal.TryParse(cant, NumberStyles.Number, CultureInfo.InvariantCulture, valorCant) Then
+        If Not Decimal.TryParse(cant, NumberStyles.Number, CultureInfo.InvariantCulture, valorCant) OrElse valorCant = 0 Then
             valorCant = 1
         End If
         ' The value is written in invariant culture so the SQL literal always uses "." as the
@@ -348,7 +348,7 @@ Partial Public Class PresupuestoUnif2023
         If CALCIVA = 0 Then
             dato1 = TxtMoneda19.Text
         Else
-            dato1 = CDec(TxtMoneda22.Text)
+            dato1 = TxtMoneda22.Text
         End If
 
         dato1 = dato1.Replace(".", "")
@@ -421,7 +421,7 @@ Partial Public Class PresupuestoUnif2023
         mostrar_codigo.Dispose()
     End Sub
     Public Sub SugerirPrecio(ByVal codigo As Long)
-        Dim dato1 As Integer, dato4 As Integer
+        Dim dato1 As Integer, dato4 As Integer, pasada As Integer
         Dim dato2 As Long
         Dim mayorValor As Decimal, DecimalCot As Decimal, Dec As Decimal, DecS As Decimal
         Dim dts As DataSet
@@ -433,6 +433,7 @@ Partial Public Class PresupuestoUnif2023
         ' one pass the last matching row wins. If no row matches in any pass, mayorValor stays 0
         ' and that is what TxtMoneda4 gets.
         For dato4 = 1 To 5
+            pasada = dato4
             For dato1 = 0 To detPrecio.Rows.Count - 1
                 dato2 = detPrecio.Rows(dato1).Item("codmoneda")
                 DecimalPrecio(dato2)
@@ -441,7 +442,7 @@ Partial Public Class PresupuestoUnif2023
                 ' DecS keeps the row's price before any conversion, so passes 3 to 5 convert from
                 ' the stored price and not from the text set below.
                 DecS = txtPrecio.Text
-                Select Case dato4
+                Select Case pasada
                     Case 1
                         If detPrecio.Rows(dato1).Item("codtipocliente") = tipocliente And detPrecio.Rows(dato1).Item("codmoneda") = TextBox6.Tag And detPrecio.Rows(dato1).Item("codprioridad") = TextBox14.Tag Then
                             txtPrecio.Text = detPrecio.Rows(dato1).Item("precioventa")
