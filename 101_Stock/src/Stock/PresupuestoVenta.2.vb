@@ -93,8 +93,8 @@ Partial Public Class PresupuestoVenta
             ' The length check above keeps an empty code from reaching this conversion.
             Dim codPresupuestoVentas As Long = Me.TextBox1.Text
 
-            ' Voiding is refused when FACTURAAFECTADA has a row whose CODVENTA equals this code.
-            If sentFuncion.Maximo("CODVENTA", "FACTURAAFECTADA WHERE CODVENTA = " & codPresupuestoVentas & " ") > 0 Then
+            ' Voiding is refused when FACTURAAFECTADA has a row for the sale this quote is applied to.
+            If sentFuncion.Maximo("CODVENTA", "FACTURAAFECTADA WHERE CODVENTA = " & sentFuncion.Maximo("CODVENTAS", "PRESUPUESTOVENTAS WHERE CODPRESUPUESTO = " & codPresupuestoVentas & " ") & " ") > 0 Then
                 Mensaje("Esta venta no se puede anular porque ya tiene cobros aplicados")
                 Exit Sub
             End If
