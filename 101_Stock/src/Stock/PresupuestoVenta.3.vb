@@ -508,6 +508,7 @@ Partial Public Class PresupuestoVenta
                 ' Reset first so a voucher type with no number row leaves no printer from the
                 ' previous type.
                 nomImpresora = ""
+                If cmdGrabar.Text = "&Grabar" Then TextBox4.Text = ""
                 Try
                     dr = sentdetpc.Ultimo(TextBox3.Tag, IpMaquina, EmpCodigo, SucCodigo)
                     Try
@@ -521,10 +522,12 @@ Partial Public Class PresupuestoVenta
                             nomImpresora = dr.Item("impresora")
                         End While
                     Catch ex As Exception
+                        Mensaje(ex.Message)
                     Finally
                         dr.Close()
                     End Try
-                Catch
+                Catch ex As Exception
+                    Mensaje(ex.Message)
                 End Try
                 ' An empty number after the lookup means no row came back for this voucher type,
                 ' machine and branch, so the voucher type is cleared and must be chosen again.
