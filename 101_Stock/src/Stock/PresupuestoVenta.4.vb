@@ -39,6 +39,8 @@ Partial Public Class PresupuestoVenta
     End Sub
     Private Sub MonedaCotizacion()
         Try
+            TxtMoneda1.Text = ""
+            TxtMoneda2.Text = ""
             Dim dsMoneda As New DataSet
             dsMoneda = sentFuncion.Moneda_Cotizacion(Principal.EmpCodigo, TextBox6.Tag, TextBox5.Text)
             TxtMoneda1.DataBindings.Clear()
