@@ -89,6 +89,7 @@ Partial Public Class PresupuestoVenta
                             Mensaje("Este producto ya está INACTIVO...")
                             TextBox9.Text = ""
                             TextBox9.Focus()
+                            Exit Sub
                         End If
                         DecimalCotizacionProducto()
                         TxtMoneda19.TextoSQL(TxtMoneda19.Text)
@@ -213,6 +214,7 @@ Partial Public Class PresupuestoVenta
                     If prec < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.Text = precioventalista
+                        prec = precioventalista
                         TxtMoneda4.Focus()
 
                     End If
@@ -644,6 +646,7 @@ Partial Public Class PresupuestoVenta
             If porcen > 0 Then
                 confirmarImpresiondescuento()
             End If
+            nomImpresora = ""
             Try
                 dr = sentdetpc.Ultimo(Me.TextBox3.Tag, Principal.IpMaquinaImp, EmpCodigo, SucCodigo)
                 Try
