@@ -49,9 +49,9 @@ Partial Public Class PresupuestoVenta2
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             precionuevo = txtPrecio.Text
                             ' Setting indice to 5 makes the increment after the For give 6, which
-                            ' ends the Do; rows left in this pass are then tested under the pass 5
-                            ' rule.
+                            ' ends the Do; the For is left so no later row replaces this price.
                             indice = 5
+                            Exit For
                         End If
                         Exit Select
                     Case 2
@@ -59,6 +59,7 @@ Partial Public Class PresupuestoVenta2
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             precionuevo = txtPrecio.Text
                             indice = 5
+                            Exit For
                         End If
                         Exit Select
                     Case 3
@@ -73,6 +74,7 @@ Partial Public Class PresupuestoVenta2
                             txtPrecio.Text = sentFuncion.Ajuste((preciovieja * precioprd) / pp2, canDecimales)
                             precionuevo = txtPrecio.Text
                             indice = 5
+                            Exit For
                         End If
                         Exit Select
                     Case 4
@@ -84,6 +86,7 @@ Partial Public Class PresupuestoVenta2
                             txtPrecio.Text = sentFuncion.Ajuste((preciovieja * precioprd) / pp2, canDecimales)
                             precionuevo = txtPrecio.Text
                             indice = 5
+                            Exit For
                         End If
                         Exit Select
                     Case 5
@@ -350,12 +353,15 @@ Partial Public Class PresupuestoVenta2
                         detcodigo_producto = detPresupuestoVentas.Rows(i).Item("codproducto")
                         detcodigo_stock = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", CStr(detcodigo_producto), EmpCodigo)
                         Dim NumeroEstadoStock = sentFuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", CStr(detcodigo_stock), EmpCodigo)
-                        ' A positive discount stops at the first product whose state number is
-                        ' OFE; the entered percentage is cleared below.
+                        ' A positive discount meeting a product whose state number is OFE is
+                        ' dropped to zero and reapplied from the first row; the entered
+                        ' percentage is cleared below.
                         If NumeroEstadoStock = "OFE" Then
                             If porcen > 0 Then
                                 productoporstock = False
-                                Exit For
+                                porcen = 0
+                                i = -1
+                                Continue For
                             End If
                         End If
 
