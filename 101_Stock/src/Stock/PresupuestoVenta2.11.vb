@@ -99,7 +99,7 @@ Partial Public Class PresupuestoVenta2
             End If
         End If
 
-        Dim AccesoAutorizado As New AccesoAutorizado
+        Using AccesoAutorizado As New AccesoAutorizado
         AccesoAutorizado.ShowDialog()
         ' A Tag of True means the sign-in dialog was accepted. The signed-in user's id is taken
         ' from AccesoAutorizado.TextBox1.Tag.
@@ -123,6 +123,7 @@ Partial Public Class PresupuestoVenta2
                 Call Mensaje("ERROR: No se ha podido autorizar el Pedido")
             End If
         End If
+        End Using
     End Sub
 
     Private Sub TextBox8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox8.TextChanged
@@ -135,7 +136,7 @@ Partial Public Class PresupuestoVenta2
             Mensaje("No puede rechazar el Pedido porque se encuentra en estado " & Label22.Text)
             Exit Sub
         End If
-        Dim AccesoAutorizado As New AccesoAutorizado
+        Using AccesoAutorizado As New AccesoAutorizado
         AccesoAutorizado.ShowDialog()
         If AccesoAutorizado.Tag = True Then
 
@@ -153,6 +154,7 @@ Partial Public Class PresupuestoVenta2
                 Call Mensaje("ERROR: No se ha podido rechazar el Pedido")
             End If
         End If
+        End Using
     End Sub
 
     Private Sub GroupBox1_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox1.Enter
