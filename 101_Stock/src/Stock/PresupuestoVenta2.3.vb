@@ -25,7 +25,7 @@ Partial Public Class PresupuestoVenta2
                 elControl2.ForeColor = Color.FromArgb(CByte(celf.ColorRed(Principal.CONCOLOR1)), CByte(celf.ColorGreen(Principal.CONCOLOR1)), CByte(celf.ColorBlue(Principal.CONCOLOR1)))
             End If
 
-            If elControl2.GetType().Name = "MetroFormCustomControls.CustomControl1" Or elControl2.GetType().Name = "Panel" Then
+            If elControl2.GetType().Name = "CustomControl1" Or elControl2.GetType().Name = "Panel" Then
                 elControl2.Font = New Font("Microsoft Sans Serif", TAMANO2, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
                 elControl2.ForeColor = Color.FromArgb(CByte(celf.ColorRed(Principal.CONCOLOR2)), CByte(celf.ColorGreen(Principal.CONCOLOR2)), CByte(celf.ColorBlue(Principal.CONCOLOR2)))
             End If
