@@ -51,8 +51,8 @@ Partial Public Class PresupuestoVenta2
         ' The line is exempt when its taxable field is zero and the discount is under 100%, or
         ' when the divisor is zero. TxtMoneda6 still holds the previous entry here; it is
         ' overwritten below.
-        If (TxtMoneda6.Text = 0 And pordscto <> 100) Or Pgravdadparamiva = 0 Then
-            Pcivalparam = Math.Round(cant * (precio - ((precio * pordscto) / 100)), 2)
+        If (TxtMoneda6.Text = 0 And pordc <> 100) Or Pgravdadparamiva = 0 Then
+            Pcivalparam = Math.Round(cant * (precio - ((precio * pordc) / 100)), 2)
             Pgravdadparam = 0
             ivadscto = 0
             If preciobrutodscto = 0 Then
@@ -60,7 +60,7 @@ Partial Public Class PresupuestoVenta2
             End If
         Else
             Pcivalparam = 0
-            Pgravdadparam = Math.Round(cant * (precio - ((precio * pordscto) / 100)), 2)
+            Pgravdadparam = Math.Round(cant * (precio - ((precio * pordc) / 100)), 2)
             If preciobrutodscto = 0 Then
                 preciobrutodscto = precio - dscto
             End If
