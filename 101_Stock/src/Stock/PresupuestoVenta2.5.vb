@@ -183,7 +183,7 @@ Partial Public Class PresupuestoVenta2
     End Sub
 
     Private Sub Grabar()
-        If (TextBox2.Text = "") Then
+        If (TextBox17.Text = "") Then
             Mensaje("Ingrese una Sucursal por favor...")
             TextBox17.Focus()
         ElseIf TextBox2.Tag = 0 Or TextBox2.Text = "" Then
@@ -296,7 +296,8 @@ Partial Public Class PresupuestoVenta2
             HabilitarBotones()
             cmdNuevo.Focus()
 
-            ' CargarDatos stays True while the position moves and goes back to False afterwards.
+            ' CargarDatos stays True, so the next Primero or Ultimo reloads the list with the saved
+            ' order.
             CargarDatos = True
 
             Dim localCod As Long
@@ -313,8 +314,6 @@ Partial Public Class PresupuestoVenta2
             Next localCod
 
             BindingContext(dsRecorrer, "Table").Position = localCod - 1
-
-            CargarDatos = False
 
             ' Printing follows every successful save, for both new and modified orders.
             ImprimirPresupuesto()
