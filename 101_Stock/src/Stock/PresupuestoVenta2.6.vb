@@ -116,7 +116,7 @@ Partial Public Class PresupuestoVenta2
 
         ' A payment mode of 1 selects RadioButton2. Every other value selects RadioButton1, so
         ' exactly one button is always checked.
-        If TextBox13.Text = 1 Then
+        If Val(TextBox13.Text.Trim) = 1 Then
             RadioButton1.Checked = False
             RadioButton2.Checked = True
         Else
