@@ -93,6 +93,7 @@ Partial Public Class PresupuestoVenta2
                 MonedaPredeterminadaDetalle()
 
                 nomImpresora = ""
+                Dim errUltimo As String = ""
                 Try
                     dr = sentdetpc.Ultimo(TextBox3.Tag, Principal.IpMaquina3, Principal.EmpCodigo, Principal.SucCodigo)
                     Try
@@ -103,15 +104,20 @@ Partial Public Class PresupuestoVenta2
                             End If
                             nomImpresora = dr("impresora")
                         End While
-                    Catch
+                    Catch exLeer As Exception
+                        errUltimo = exLeer.Message
                     Finally
                         dr.Close()
                     End Try
 
-                Catch
+                Catch exUltimo As Exception
+                    errUltimo = exUltimo.Message
                 End Try
+                If errUltimo <> "" Then
+                    MsgBox("Error" & vbCrLf & errUltimo)
+                End If
                 If TextBox4.Text = "" Then
-                    Mensaje("Este comprobante no tiene un rango de numero asignado")
+                    If errUltimo = "" Then Mensaje("Este comprobante no tiene un rango de numero asignado")
                     TextBox3.Tag = 0
                     TextBox3.Text = ""
                     Label20.Text = ""
