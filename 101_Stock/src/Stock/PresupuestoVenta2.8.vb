@@ -252,6 +252,7 @@ Partial Public Class PresupuestoVenta2
                         Mensaje("Este producto ya está INACTIVO...")
                         TextBox9.Text = ""
                         TextBox9.Focus()
+                        Exit Sub
                     End If
                     DecimalCotizacionProducto()
                     TxtMoneda19.Text = TxtMoneda19.Text
@@ -416,6 +417,7 @@ Partial Public Class PresupuestoVenta2
                     If precio < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.Text = precioventalista
+                        precio = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
