@@ -177,7 +177,7 @@ Partial Public Class PresupuestoVenta2
                 TextBox11.Text = 0
             End If
         Else
-            If Me.cmdGrabar.Text = "&Grabar" And cmdGrabar.Text = "&GrabarMod." Then
+            If Me.cmdGrabar.Enabled And (Me.cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod.") Then
                 If detPresupuestoVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
@@ -193,7 +193,7 @@ Partial Public Class PresupuestoVenta2
                 TextBox11.Text = 1
             End If
         Else
-            If Me.cmdGrabar.Text = "&Grabar" And cmdGrabar.Text = "&GrabarMod." Then
+            If Me.cmdGrabar.Enabled And (Me.cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod.") Then
                 If detPresupuestoVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
@@ -299,6 +299,7 @@ Partial Public Class PresupuestoVenta2
         ' Checks the stock of the product (code from TextBox9.Tag) in this branch. If the reader
         ' returns no row, no check runs and no message is shown.
         dr = sentPresupuestoVenta.Producto_Sucursal(Val(TextBox9.Tag), SucCodigo)
+        Try
         Dim cantidad As Decimal
         Dim cantpresupuesto As Decimal = TxtMoneda3.Text
         While dr.Read
@@ -327,7 +328,9 @@ Partial Public Class PresupuestoVenta2
                 End If
             End If
         End While
-        dr.Close()
+        Finally
+            dr.Close()
+        End Try
 
     End Sub
     Private Sub ImprimirPresupuesto()
