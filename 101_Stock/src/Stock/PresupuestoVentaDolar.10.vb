@@ -363,13 +363,13 @@ salida2:
         frm.cmdSi.Text = "Sin Membrete"
         frm.cmdNo.Text = "Con Membrete"
 
-        frm.ShowDialog()
         implx = ""
         frm.lblMensaje.Focus()
         ' linea de control te deja en el boton por defecto
         frm.ActiveControl = frm.lblMensaje
         ' es para que el polvo este de fondo blanco
         frm.lblMensaje.Select()
+        frm.ShowDialog()
 
         ' implx is SI only for DialogResult.Yes; any other result, including closing the window,
         ' gives NO.
