@@ -363,6 +363,7 @@ Partial Public Class PresupuestoVentaDolar
 
         If TextBox9.Text = "" Then
             Mensaje("El codigo ingresado no existe")
+            txtFocus.Text = "nolimpia"
             TextBox9.Focus()
             Exit Sub
         End If
@@ -388,6 +389,7 @@ Partial Public Class PresupuestoVentaDolar
         ' A positive exempt amount left in TxtMoneda5 blocks the line.
         If TxtMoneda5.Text > 0 Then
             Mensaje("No está permitido ingresar valores exentos de IVA...!!!")
+            txtFocus.Text = "nolimpia"
             TextBox9.Focus()
             Exit Sub
         End If
@@ -434,7 +436,7 @@ Partial Public Class PresupuestoVentaDolar
             ' runs in this same call and resets them for the next line.
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
-            TextBox9.Focus()
+            If txtFocus.Text <> "nolimpia" Then TextBox9.Focus()
 
         End If
 
