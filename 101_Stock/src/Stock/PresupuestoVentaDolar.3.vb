@@ -174,7 +174,7 @@ Partial Public Class PresupuestoVentaDolar
                 Exit Sub
             End If
         End If
-        If TextBox2.Text = "" Then
+        If TextBox17.Text = "" Then
             Mensaje("Ingrese una Sucursal por favor...")
             Me.TextBox17.Focus()
             Exit Sub
@@ -228,7 +228,7 @@ Partial Public Class PresupuestoVentaDolar
         ' A discount over 50 needs explicit confirmation before saving.
         If Me.TxtMoneda17.Text > 50 Then
             confirmardescuento()
-            If sino = "NO" Then TxtMoneda17.Focus() : Exit Sub
+            If sino = "NO" Or sino = "" Then TxtMoneda17.Focus() : Exit Sub
         End If
         ' The 20-line limit applies only while EstadoDetalle is 0. The navigation methods reset it
         ' to 0.
