@@ -148,6 +148,7 @@ Partial Public Class PresupuestoVentaDolar
                 Mensaje("Este producto ya está INACTIVO...")
                 TextBox9.Text = ""
                 TextBox9.Focus()
+                Exit Sub
             End If
 
             DecimalCotizacionProducto()
@@ -246,6 +247,7 @@ Partial Public Class PresupuestoVentaDolar
                         If PrecioUnitario < precioventalista Then
                             Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                             TxtMoneda4.TextoSQL(precioventalista)
+                            PrecioUnitario = precioventalista
                             TxtMoneda4.Focus()
                         End If
                     End If
