@@ -15,7 +15,7 @@ Partial Public Class PresupuestoVentaDolar
             End If
 
         Else
-            If cmdGrabar.Text = "&Grabar" And cmdGrabar.Text = "&GrabarMod." Then
+            If cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod." Then
                 If detPresupuestoVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
@@ -35,7 +35,7 @@ Partial Public Class PresupuestoVentaDolar
             End If
 
         Else
-            If cmdGrabar.Text = "&Grabar" And cmdGrabar.Text = "&GrabarMod." Then
+            If cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod." Then
                 If detPresupuestoVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
@@ -131,6 +131,7 @@ Partial Public Class PresupuestoVentaDolar
     Private Sub TxtMoneda3_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMoneda3.Validated
         If TxtMoneda3.Text = "" Then TxtMoneda3.Text = 0
         dr = sentPresupuestoVenta.Producto_Sucursal(Val(TextBox9.Tag), Principal.SucCodigo)
+        Try
         Dim existencia_sucursal As Decimal
         Dim cantidad_a_pedir As Decimal = TxtMoneda3.Text
         Dim existencia_listado_sucursales As Decimal = Me.SentVentas.ExistenciaTotalProducto(TextBox9.Tag, Principal.EmpCodigo)
@@ -168,7 +169,9 @@ Partial Public Class PresupuestoVentaDolar
                 End If
             End If
         End While
-        dr.Close()
+        Finally
+            dr.Close()
+        End Try
     End Sub
 
     Private Sub ImprimirPresupuesto()
@@ -325,6 +328,7 @@ Partial Public Class PresupuestoVentaDolar
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             precio = txtPrecio.Text
                             op = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i)("codtipocliente") = tipocliente And detPrecio.Rows(i)("codmoneda") = TextBox6.Tag Then
@@ -332,6 +336,7 @@ Partial Public Class PresupuestoVentaDolar
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             precio = txtPrecio.Text
                             op = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i)("codtipocliente") = tipocliente And detPrecio.Rows(i)("codmoneda") = TextBox15.Tag Then
@@ -340,6 +345,7 @@ Partial Public Class PresupuestoVentaDolar
                             txtPrecio.Text = sentFuncion.Ajuste((precio2 * tc) / Cotizacion, canDecimales)
                             precio = txtPrecio.Text
                             op = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i)("codtipocliente") = tipocliente And detPrecio.Rows(i)("codmoneda") = TextBox16.Tag Then
@@ -348,6 +354,7 @@ Partial Public Class PresupuestoVentaDolar
                             txtPrecio.Text = sentFuncion.Ajuste((precio2 * tc) / Cotizacion, canDecimales)
                             precio = txtPrecio.Text
                             op = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(i)("codtipocliente") = tipocliente Then
