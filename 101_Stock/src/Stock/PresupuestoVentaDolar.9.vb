@@ -86,10 +86,10 @@ Partial Public Class PresupuestoVentaDolar
                 End If
 
 
-                If nod.Attributes.GetNamedItem("key").Value = "PresupuestoVentasColor1" Then
+                If nod.Attributes.GetNamedItem("key").Value = "PresupuestoVentaDolarColor1" Then
                     nod.Attributes.GetNamedItem("value").Value = Color1
                 End If
-                If nod.Attributes.GetNamedItem("key").Value = "PresupuestoVentasColor2" Then
+                If nod.Attributes.GetNamedItem("key").Value = "PresupuestoVentaDolarColor2" Then
                     nod.Attributes.GetNamedItem("value").Value = Color2
                 End If
 
@@ -206,11 +206,22 @@ Partial Public Class PresupuestoVentaDolar
                     Dim pordesc, desc, cant, precioventabruto, precioventaneto, IvaTotal As Decimal
                     Dim codproducto, codEstado As Long
                     Dim _losProductos As Boolean = True
+                    If porcen > 0 Then
+                        For row = 0 To detPresupuestoVentas.Rows.Count - 1
+                            codproducto = detPresupuestoVentas.Rows(row)("codproducto")
+                            codEstado = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codproducto, EmpCodigo, True)
+                            If sentFuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", codEstado, EmpCodigo, True) = "OFE" Then
+                                _losProductos = False
+                                Exit For
+                            End If
+                        Next
+                    End If
+                    If _losProductos Then
                     For row = 0 To detPresupuestoVentas.Rows.Count - 1
                         codproducto = detPresupuestoVentas.Rows(row)("codproducto")
                         codEstado = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codproducto, EmpCodigo, True)
                         ' The first product in state OFE stops the loop when a discount is set;
-                        ' rows before it have already been rewritten and totalled.
+                        ' the scan above keeps any row from being rewritten in that case.
                         If sentFuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", codEstado, EmpCodigo, True) = "OFE" Then
                             If porcen > 0 Then
                                 _losProductos = False
@@ -273,8 +284,8 @@ Partial Public Class PresupuestoVentaDolar
                         costextendido = costunitario + ((costunitario * porciva) / 100)
                         costextendido = sentFuncion.Ajuste(costextendido, canDecimales)
 
-                        ' Refusing here exits without MakeTotales for this row; earlier rows keep
-                        ' their new values.
+                        ' Refusing here recomputes the totals and exits; this and earlier rows
+                        ' keep their new values.
                         If precioventaneto < costextendido Then
                             mensajecosto()
 
@@ -283,6 +294,7 @@ Partial Public Class PresupuestoVentaDolar
                                 TextBox10.Text = ""
                                 TxtMoneda4.Text = ""
 
+                                MakeTotales()
                                 TextBox9.Focus()
                                 Exit Sub
                             End If
@@ -293,6 +305,7 @@ Partial Public Class PresupuestoVentaDolar
                         MakeTotales()
 
                     Next
+                    End If
                     If _losProductos = False Then
                         Mensaje("No puede otorgar descuentos, hay productos en oferta")
                         porcen = Nothing
@@ -588,6 +601,8 @@ Partial Public Class PresupuestoVentaDolar
                         TextBox2.Focus()
                         Exit Function
                     End If
+                Else
+                    Exit Function
                 End If
                 If SentVentas.ActualizaRucCI(Val(TextBox2.Tag), "", varCedula.Trim, 1, EmpCodigo) = True Then
                     Mensaje("CI actualizado")
