@@ -75,7 +75,7 @@ Partial Public Class PresupuestoVentaDolarNeto
                 TextBox11.Text = 0
             End If
         Else
-            If Me.cmdGrabar.Text = "&Grabar" And Me.cmdGrabar.Text = "&GrabarMod." Then
+            If Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod." Then
                 If detPresupuestoVentas.Rows.Count > 0 Then
                     Call Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
@@ -91,7 +91,7 @@ Partial Public Class PresupuestoVentaDolarNeto
                 TextBox11.Text = 1
             End If
         Else
-            If Me.cmdGrabar.Text = "&Grabar" And Me.cmdGrabar.Text = "&GrabarMod." Then
+            If Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod." Then
                 If detPresupuestoVentas.Rows.Count > 0 Then
                     Call Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
@@ -332,7 +332,7 @@ Partial Public Class PresupuestoVentaDolarNeto
         cotizacion = NumeroInvariante(cotizacion)
         ' The rate divides the price inside the SQL, so a zero or unparsable rate
         ' (NumeroInvariante gives "0") falls back to 1.
-        If cotizacion = "0" Then
+        If Decimal.Parse(cotizacion, CultureInfo.InvariantCulture) = 0 Then
             cotizacion = "1"
         End If
 
