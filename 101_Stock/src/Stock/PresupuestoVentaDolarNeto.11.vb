@@ -79,6 +79,7 @@ Partial Public Class PresupuestoVentaDolarNeto
                             ' Setting aux to 5 means the increment after the For gives 6, so the
                             ' While ends after this pass.
                             aux = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i).Item("codtipocliente") = tipocliente And detPrecio.Rows(i).Item("codmoneda") = TextBox6.Tag Then
@@ -86,6 +87,7 @@ Partial Public Class PresupuestoVentaDolarNeto
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             oldprecio = txtPrecio.Text
                             aux = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i).Item("codtipocliente") = tipocliente And detPrecio.Rows(i).Item("codmoneda") = TextBox15.Tag Then
@@ -99,6 +101,7 @@ Partial Public Class PresupuestoVentaDolarNeto
                             txtPrecio.Text = sentFuncion.Ajuste(precio * cot2 / cot1, canDecimales)
                             oldprecio = txtPrecio.Text
                             aux = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i).Item("codtipocliente") = tipocliente And detPrecio.Rows(i).Item("codmoneda") = TextBox16.Tag Then
@@ -109,6 +112,7 @@ Partial Public Class PresupuestoVentaDolarNeto
                             txtPrecio.Text = sentFuncion.Ajuste(precio * cot2 / cot1, canDecimales)
                             oldprecio = txtPrecio.Text
                             aux = 5
+                            Exit For
                         End If
                     Case 5
                         ' The last pass matches on customer type alone, whatever the currency.
@@ -195,6 +199,7 @@ Partial Public Class PresupuestoVentaDolarNeto
             If TextBox17.Tag = 0 Then
                 Mensaje("Codigo no existe...Verifique!!!")
                 TextBox17.Focus()
+                Exit Sub
             Else
                 Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "NUMSUCURSAL", TextBox17.Text, EmpCodigo, True)
 
@@ -259,10 +264,10 @@ Partial Public Class PresupuestoVentaDolarNeto
                         sec.Attributes.GetNamedItem("value").Value = "0"
                     End If
                 End If
-                If sec.Attributes.GetNamedItem("key").Value = "PresupuestoVentasColor1" Then
+                If sec.Attributes.GetNamedItem("key").Value = "PresupuestoVentaDolarColor1" Then
                     sec.Attributes.GetNamedItem("value").Value = Me.Color1
                 End If
-                If sec.Attributes.GetNamedItem("key").Value = "PresupuestoVentasColor2" Then
+                If sec.Attributes.GetNamedItem("key").Value = "PresupuestoVentaDolarColor2" Then
                     sec.Attributes.GetNamedItem("value").Value = Me.Color2
                 End If
             End If
@@ -375,6 +380,15 @@ Partial Public Class PresupuestoVentaDolarNeto
                     Dim ofe As String
                     Dim codestadoproducto2 As Long
 
+                    If porcen > 0 Then
+                        For z = 0 To detPresupuestoVentas.Rows.Count - 1
+                            codproducto = detPresupuestoVentas.Rows(z).Item("codproducto")
+                            codestadoproducto2 = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codproducto, EmpCodigo, True)
+                            ofe = sentFuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", codestadoproducto2, EmpCodigo, True)
+                            If ofe = "OFE" Then tieneofertas = False
+                        Next
+                    End If
+                    If tieneofertas Then
                     For z = 0 To detPresupuestoVentas.Rows.Count - 1
                         codproducto = detPresupuestoVentas.Rows(z).Item("codproducto")
                         codestadoproducto2 = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codproducto, EmpCodigo, True)
@@ -454,6 +468,7 @@ Partial Public Class PresupuestoVentaDolarNeto
                         End If
                         Call MakeTotales()
                     Next
+                    End If
                     If tieneofertas = False Then
                         Mensaje("No puede otorgar descuentos, hay productos en oferta")
                         porcen = 0
