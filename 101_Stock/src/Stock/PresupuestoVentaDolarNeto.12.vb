@@ -91,9 +91,8 @@ Partial Public Class PresupuestoVentaDolarNeto
                 Else
                     Mensaje("Error al registrar presupuesto perdido")
                 End If
-            Else
-                pasar.Dispose()
             End If
+            pasar.Dispose()
         Else
             Mensaje("Seleccione un motivo para marcar el presupuesto como perdido")
         End If
@@ -109,9 +108,9 @@ Partial Public Class PresupuestoVentaDolarNeto
 
 
         pasar.TextBox19.Focus()
-        pasar.Text = "ADVERTENCIA "
-        pasar.Label35.Text = "ESTE PRODUCTO NO TIENE SUFICIENTE STOCK "
-        pasar.Label1.Text = "DESEA PRESUPUESTAR DE TODOS MODOS? "
+        pasar.Text = "CONFIRMACION "
+        pasar.Label35.Text = "IMPRESION DIRECTA "
+        pasar.Label1.Text = "DESEA IMPRIMIR DIRECTAMENTE? "
         pasar.ShowDialog()
         sino = pasar.TextBox19.Text.Trim.ToUpper
         pasar.Dispose()
@@ -242,6 +241,8 @@ Partial Public Class PresupuestoVentaDolarNeto
                         Exit Function
                     End If
 
+                Else
+                    Exit Function
                 End If
 
                 If SentVentas.ActualizaRucCI(Val(TextBox2.Tag), "", str_obtenidoCI.Trim, 1, EmpCodigo) Then
