@@ -283,7 +283,7 @@ Partial Public Class PresupuestoVentaDolarNeto
             Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, Principal.EmpCodigo, True)
             predeterminado = TextBox3.Text
         Else
-            Mensaje("No existe el tipo de comprobante " & TextBox3.Text & " previsto para este movimiento!!")
+            Mensaje("No existe el tipo de comprobante " & "PRE" & " previsto para este movimiento!!")
             TextBox3.Tag = 0
             TextBox3.Text = ""
             TextBox3.Focus()
@@ -335,7 +335,7 @@ Partial Public Class PresupuestoVentaDolarNeto
                 If TextBox2.Text = "9999" Then
                     TextBox2.ReadOnly = False
                 Else
-                    TextBox2.ReadOnly = False
+                    TextBox2.ReadOnly = True
                 End If
 
                 DeshabilitarBotones()
@@ -353,8 +353,8 @@ Partial Public Class PresupuestoVentaDolarNeto
         If TextBox1.Text.Length > 0 Then
             Dim mCodVenta As Long
 
-            mCodVenta = CLng(TextBox1.Text)
-            ' Any FACTURAAFECTADA row whose CODVENTA matches this number blocks voiding.
+            mCodVenta = CLng(sentFuncion.Maximo("CODVENTAS", "PRESUPUESTOVENTAS WHERE CODPRESUPUESTO = " & CLng(TextBox1.Text) & " "))
+            ' Any FACTURAAFECTADA row whose CODVENTA matches the sale linked to this quotation blocks voiding.
             If sentFuncion.Maximo("CODVENTA", "FACTURAAFECTADA WHERE CODVENTA = " & mCodVenta & " ") > 0 Then
                 Mensaje("Esta venta no se puede anular porque ya tiene cobros aplicados")
             Else
