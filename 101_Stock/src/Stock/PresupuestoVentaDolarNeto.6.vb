@@ -23,16 +23,16 @@ Partial Public Class PresupuestoVentaDolarNeto
         Dim digito As String = "-"
 
         If cmdGrabar.Enabled = True Then
-            ' In VB And binds tighter than Or, so the ReadOnly test applies only when the caption
-            ' is "&GrabarMod."; with "&Grabar" the checks run even on a read-only field.
-            If cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod." And TextBox2.ReadOnly = False Then
+            ' The ReadOnly test applies to both captions, so a read-only field is never
+            ' checked again.
+            If (cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod.") And TextBox2.ReadOnly = False Then
                 TextBox2.Text = TextBox2.Text.ToUpper()
                 Label19.Text = ""
                 'codigo de cliente
                 If TextBox2.Text <> "" Then
                     ' The cash client 9999 can never be quoted, so the code is cleared before
                     ' anything is looked up.
-                    If TextBox2.Text = "9999" Then
+                    If TextBox2.Text.Trim = "9999" Then
                         TextBox2.Text = ""
                         TextBox2.Focus()
                         Mensaje("No puede presupuestar a este cliente")
@@ -205,8 +205,8 @@ Partial Public Class PresupuestoVentaDolarNeto
                             ' changed.
                             TextBox2.ReadOnly = False
                         Else
-                            ' Reached only when the code equals "9999" after trimming but not
-                            ' exactly, because the exact value was turned away above.
+                            ' Not reached from here, because any code equal to "9999" after
+                            ' trimming is turned away above.
                             TextBox2.ReadOnly = True 'Si es 9999 pasamos siguiente sin validar
                             Dim largo As Integer = ruc.Trim.Length
                             Dim result As Integer
@@ -471,12 +471,14 @@ Partial Public Class PresupuestoVentaDolarNeto
                             Exit Sub
                         End If
                     Catch
+                        If cmdGrabar.Text = "&Grabar" Then TextBox4.Text = ""
                     Finally
                         ' Runs on every path, including the Exit Sub above, so the reader is
                         ' always closed.
                         dr.Close()
                     End Try
                 Catch ex As Exception
+                    If cmdGrabar.Text = "&Grabar" Then TextBox4.Text = ""
                 End Try
 
                 ' An empty number here also covers a lookup that raised an exception, since those
