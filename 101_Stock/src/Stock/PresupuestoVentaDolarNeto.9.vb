@@ -140,6 +140,7 @@ Partial Public Class PresupuestoVentaDolarNeto
                             Mensaje("Este producto ya está INACTIVO...")
                             TextBox9.Text = ""
                             TextBox9.Focus()
+                            Exit Sub
                         End If
                         Dim preciounitario As Decimal
                         Call DecimalCotizacionProducto()
