@@ -36,7 +36,7 @@ Partial Public Class PresupuestoVentaDolarTigre
                 ' found below belongs to a different client.
                 If cedu = ci Then Exit Function
                 ' Single quotes are doubled so the number stays inside the SQL string literal.
-                If sentFuncion.Maximo("CODCLIENTE", "Clientes WHERE NUMCEDULA = '" & cedu.Replace("'", "''") & "' ") > 0 Then
+                If cedu.Trim() <> "" AndAlso sentFuncion.Maximo("CODCLIENTE", "Clientes WHERE NUMCEDULA = '" & cedu.Replace("'", "''") & "' ") > 0 Then
                     ' The only way out is typing S, and the C.I. is not saved.
                     Do
                         sino = InputBox("ESTA CEDULA YA CORRESPONDE A OTRO CLIENTE INGRESE  (S) Salir ", "", "")
@@ -54,7 +54,7 @@ Partial Public Class PresupuestoVentaDolarTigre
                                     Me.TextBox2.Focus()
                                     Exit Function
                                 End If
-                                If Not IsNumeric(cedu) Then
+                                If Not System.Text.RegularExpressions.Regex.IsMatch(cedu.Trim(), "\A[0-9]+\z") Then
                                     MsgBox("Nº de C.I. no válido, solo debe ingresar números")
                                     Me.TextBox2.Focus()
                                     Exit Function
@@ -62,8 +62,8 @@ Partial Public Class PresupuestoVentaDolarTigre
                             End If
                             Dim xLong As Integer = cedu.Trim.Length
                             Dim actualiza As String
-                            ' IsNumeric accepts a leading sign, so "-12345" gets past the check
-                            ' above. This loop rejects any hyphen.
+                            ' The digit check above already stops a sign such as "-12345".
+                            ' This loop also rejects any hyphen.
                             For c As Integer = 0 To xLong - 1
                                 Dim x As String = cedu.Substring(c, 1)
                                 actualiza = cedu.Substring(c, 1)
@@ -82,7 +82,7 @@ Partial Public Class PresupuestoVentaDolarTigre
                             If actu <> "" Then
                                 If actu = "SI" Or actu = "NO" Then
                                     If actu = "SI" Then
-                                        If cedu.Length < 5 Then
+                                        If cedu.Trim.Length < 5 Then
                                             MsgBox("La cantidad de digitos ingresados es inferior al limite CI no Actualizado")
                                             Me.TextBox2.Focus()
                                         Else
@@ -205,7 +205,7 @@ Partial Public Class PresupuestoVentaDolarTigre
                                                     Dim primero, final, car As String
                                                     primero = RucIngresado.Substring(0, RucIngresado.LastIndexOf("-"))
                                                     If RucIngresado.LastIndexOf("-") + 1 < Len(RucIngresado.Trim) Then
-                                                        final = RucIngresado.Substring((RucIngresado.LastIndexOf("-") + 1), 1)
+                                                        final = RucIngresado.Substring(RucIngresado.LastIndexOf("-") + 1)
                                                         car = sentFuncion.getDV(primero)
                                                         If car <> final Then
                                                             MsgBox("El digito verificador ingresado es incorrecto")
