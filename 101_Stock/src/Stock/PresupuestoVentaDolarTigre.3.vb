@@ -179,7 +179,7 @@ Partial Public Class PresupuestoVentaDolarTigre
         If cb_remision.Checked = True Then
             Call confirmarPresupuestoRemision()
             If sino = "SI" Then
-                contador = 0
+                contador = 1
             End If
         End If
 
@@ -213,10 +213,10 @@ Partial Public Class PresupuestoVentaDolarTigre
             Mensaje("No puede guardar este presupuesto sin antes actualizar el detalle")
             Me.TextBox9.Focus()
         Else
-            ' Comparing Text with 50 is late-bound. Only an answer of NO stops the save, in any
+            ' An empty discount skips the check. Only an answer of NO stops the save, in any
             ' case because of Option Compare Text. Any other answer, including an empty one,
             ' proceeds.
-            If TxtMoneda17.Text > 50 Then
+            If TxtMoneda17.Text <> "" AndAlso TxtMoneda17.Text > 50 Then
                 confirmardescuento()
                 If sino = "NO" Then
                     TxtMoneda17.Focus()
