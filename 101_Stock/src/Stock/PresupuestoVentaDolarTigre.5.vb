@@ -352,6 +352,7 @@ Partial Public Class PresupuestoVentaDolarTigre
 
 
                 Catch ex As Exception
+                    If Me.cmdGrabar.Text = "&Grabar" Then TextBox4.Text = ""
                 End Try
 
                 If TextBox4.Text = "" Then
