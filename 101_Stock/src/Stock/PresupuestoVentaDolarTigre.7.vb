@@ -138,6 +138,7 @@ Partial Public Class PresupuestoVentaDolarTigre
                         Mensaje("Este producto ya está INACTIVO...")
                         TextBox9.Text = ""
                         TextBox9.Focus()
+                        Exit Sub
                     End If
 
                     DecimalCotizacionProducto()
@@ -251,6 +252,7 @@ Partial Public Class PresupuestoVentaDolarTigre
                             If vartxtmoneda4 < precioventalista Then
                                 Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                                 TxtMoneda4.TextoSQL(precioventalista)
+                                vartxtmoneda4 = precioventalista
                                 TxtMoneda4.Focus()
                             End If
                         End If
@@ -312,6 +314,7 @@ Partial Public Class PresupuestoVentaDolarTigre
                     If varprecio < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.Text = precioventalista
+                        varprecio = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
