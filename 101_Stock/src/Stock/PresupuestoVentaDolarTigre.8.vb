@@ -247,14 +247,17 @@ Partial Public Class PresupuestoVentaDolarTigre
         CANDOLAR = CANDOLAR.Replace(".", "")
         CANDOLAR = CANDOLAR.Replace(",", ".")
 
-        ' Only the exact text "0" is mapped to 1, so the query has no divisor of zero from an
-        ' empty rate.
-        If CANDOLAR = "0" Then
-            CANDOLAR = "1"
+        ' An empty rate or any rate equal to zero is mapped to 1, so the query has no divisor of
+        ' zero.
+        If CANDOLAR.Trim() = "" Then
+            CANDOLAR = "0"
         End If
         ' Parsing and reformatting with the invariant culture means only a valid number is put
         ' into the SQL text; anything else throws FormatException here.
         CANDOLAR = NumeroSQL(CANDOLAR)
+        If Decimal.Parse(CANDOLAR, NumberStyles.Number, CultureInfo.InvariantCulture) = 0 Then
+            CANDOLAR = "1"
+        End If
 
         Dim IV As String
         If Principal.CALCIVA = 0 Then
@@ -407,10 +410,9 @@ Partial Public Class PresupuestoVentaDolarTigre
                             txtPrecio.Text = detPrecio.Rows(i)("precioventa")
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             detPrecio1 = txtPrecio.Text
-                            ' k = 5 stops the search: the increment after the For makes it 6 and
-                            ' the Do ends. Rows left in this same pass are still tested under case
-                            ' 5, and a match there replaces detPrecio1.
-                            k = 5
+                            ' k = 6 stops the search: no case matches the rows left in this pass,
+                            ' and the increment after the For makes it 7 so the Do ends.
+                            k = 6
                         End If
 
                     Case 2 'si el tipo de cliente esta en pesos
@@ -418,7 +420,7 @@ Partial Public Class PresupuestoVentaDolarTigre
                             txtPrecio.Text = detPrecio.Rows(i)("precioventa")
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             detPrecio1 = txtPrecio.Text
-                            k = 5
+                            k = 6
                         End If
 
 
@@ -436,7 +438,7 @@ Partial Public Class PresupuestoVentaDolarTigre
                             ' DivideByZeroException on Decimal.
                             txtPrecio.Text = sentFuncion.Ajuste(precio * CotizacionMoneda / CotizacionCliente, canDecimales)
                             detPrecio1 = txtPrecio.Text
-                            k = 5
+                            k = 6
                         End If
 
                     Case 4 'si el tipo de cliente esta en REALES
@@ -450,7 +452,7 @@ Partial Public Class PresupuestoVentaDolarTigre
 
                             txtPrecio.Text = sentFuncion.Ajuste((precio * CotizacionMoneda / CotizacionCliente), canDecimales)
                             detPrecio1 = txtPrecio.Text
-                            k = 5
+                            k = 6
                         End If
                     Case 5
                         If detPrecio.Rows(i)("codtipocliente") = tipocliente Then
