@@ -151,9 +151,20 @@ Partial Public Class PresupuestoVentaDolarTigre
                     Dim er As Long
                     Dim ret As Boolean
                     ret = True
+                    If porcen > 0 Then
+                        For i As Integer = 0 To detPresupuestoVentas.Rows.Count - 1
+                            codpro = detPresupuestoVentas.Rows(i).Item("codproducto")
+                            er = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codpro, Principal.EmpCodigo, True)
+                            If sentFuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", er, Principal.EmpCodigo, True) = "OFE" Then
+                                ret = False
+                                Exit For
+                            End If
+                        Next
+                    End If
                     ' Each row is recomputed from its gross price. With price 10.00, porcen 15,
                     ' quantity 3 and canDecimales 2, the unit reduction is 1.50, Descuento is 4.50
                     ' and the net price is 8.50.
+                    If ret Then
                     For i As Integer = 0 To detPresupuestoVentas.Rows.Count - 1
                         codpro = detPresupuestoVentas.Rows(i).Item("codproducto")
                         er = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codpro, Principal.EmpCodigo, True)
@@ -195,6 +206,7 @@ Partial Public Class PresupuestoVentaDolarTigre
                         ' the loop exits early.
                         MakeTotales()
                     Next
+                    End If
                     If Not ret Then
                         Mensaje("No puede otorgar descuentos, hay productos en oferta")
                         porcen = 0
