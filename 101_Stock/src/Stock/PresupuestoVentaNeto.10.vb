@@ -223,6 +223,7 @@ Partial Public Class PresupuestoVentaNeto
         End If
 
         dr = sentPresupuestoVenta.Producto_Sucursal(Val(TextBox9.Tag), SucCodigo)
+        Try
 
 
         Dim cantidadSucursalActual, Cantidad, cantidadGeneral As Decimal
@@ -277,7 +278,9 @@ Partial Public Class PresupuestoVentaNeto
                 End If
             End If
         End While
-        dr.Close()
+        Finally
+            dr.Close()
+        End Try
     End Sub
     Private Sub ImprimirPresupuesto()
         Dim msg As New frmMensaje
@@ -376,8 +379,8 @@ Partial Public Class PresupuestoVentaNeto
         coZero = coZero.Replace(".", "")
         coZero = coZero.Replace(",", ".")
 
-        ' A bare "0" rate becomes 1 because coZero is the divisor in the converted price.
-        If coZero = "0" Then
+        ' A zero rate becomes 1 because coZero is the divisor in the converted price.
+        If Val(coZero) = 0 Then
             coZero = "1"
         End If
 
