@@ -128,11 +128,10 @@ Partial Public Class PresupuestoVentaNeto
                             txtPrecio.Text = detPrecio.Rows(i)("precioventa")
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             preciosugerido = CDec(txtPrecio.Text)
-                            ' Setting coloperacion to 5 ends the outer loop after this pass. The
-                            ' remaining rows of this pass are then tested under Case 5, so a later
-                            ' row of the same customer type replaces the price with its converted
-                            ' value.
+                            ' Setting coloperacion to 5 and leaving the inner loop ends the outer
+                            ' loop after this pass.
                             coloperacion = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i)("codtipocliente") = tipocliente And detPrecio.Rows(i)("codmoneda") = TextBox6.Tag Then
@@ -140,6 +139,7 @@ Partial Public Class PresupuestoVentaNeto
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             preciosugerido = CDec(txtPrecio.Text)
                             coloperacion = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i)("codtipocliente") = tipocliente And detPrecio.Rows(i)("codmoneda") = TextBox15.Tag Then
@@ -151,6 +151,7 @@ Partial Public Class PresupuestoVentaNeto
                             txtPrecio.Text = sentFuncion.Ajuste(((precio1 * cotizacion24) / cotizacion1), canDecimales)
                             preciosugerido = CDec(txtPrecio.Text)
                             coloperacion = 5
+                            Exit For
                         End If
 
                     Case 4
@@ -162,6 +163,7 @@ Partial Public Class PresupuestoVentaNeto
                             txtPrecio.Text = sentFuncion.Ajuste(((precio1 * cotizacion24) / cotizacion1), canDecimales)
                             preciosugerido = CDec(txtPrecio.Text)
                             coloperacion = 5
+                            Exit For
                         End If
 
                     Case 5
@@ -268,13 +270,13 @@ Partial Public Class PresupuestoVentaNeto
             If TextBox17.Tag = 0 Then
                 Mensaje("Codigo de sucursal no existe...Verifique!!!")
                 TextBox17.Focus()
+                Exit Sub
             Else
                 Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "NUMSUCURSAL", TextBox17.Text, Principal.EmpCodigo, True)
             End If
         End If
 
-        ' This runs whenever the code is not empty, even if the branch was not found or the form
-        ' is not in editing mode.
+        ' This runs when the branch was found, or when the form is not in editing mode.
         traer_comprobante()
         TextBox3.Focus()
     End Sub
@@ -312,11 +314,11 @@ Partial Public Class PresupuestoVentaNeto
                     End If
                 End If
 
-                If hijo.Attributes.GetNamedItem("key").Value = "PresupuestoVentaColor1" Then
+                If hijo.Attributes.GetNamedItem("key").Value = "PresupuestoVentaColor1" Or hijo.Attributes.GetNamedItem("key").Value = "PresupuestoVentasColor1" Then
                     TopLeftColor.Color = Color.FromName(CType(hijo.Attributes.GetNamedItem("value").Value.ToString, String))
                 End If
 
-                If hijo.Attributes.GetNamedItem("key").Value = "PresupuestoVentaColor2" Then
+                If hijo.Attributes.GetNamedItem("key").Value = "PresupuestoVentaColor2" Or hijo.Attributes.GetNamedItem("key").Value = "PresupuestoVentasColor2" Then
                     BottomRightColor.Color = Color.FromName(CType(hijo.Attributes.GetNamedItem("value").Value.ToString, String))
                 End If
 
@@ -371,7 +373,7 @@ Partial Public Class PresupuestoVentaNeto
     End Sub
 
     ''' <summary>
-    ''' ban and con are cleared once per call, not once per row.
+    ''' con is cleared once per call; ban is cleared once per row.
     ''' </summary>
     Public Sub RecargarCantidadMadre()
         con = 0
@@ -384,6 +386,7 @@ Partial Public Class PresupuestoVentaNeto
             detPresupuestoVentas2.Columns.Add(ocodigomadre)
 
             For m = 1 To detPresupuestoVentas.Rows.Count
+                ban = 0
                 ' Each detail code is reduced with Extrae over positions 1 to 6 and compared with
                 ' the values already collected.
                 madre = Funcion.Cadenas.Extrae(CStr(detPresupuestoVentas.Rows(m - 1)("Codigo")), 1, 6)
