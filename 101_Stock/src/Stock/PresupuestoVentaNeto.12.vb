@@ -62,16 +62,15 @@ Partial Public Class PresupuestoVentaNeto
                     Dim rucparte2 As String
                     Dim rucparte3 As String
 
-                    ' The base is everything before the last dash and the check digit is the
-                    ' single character after it. For "80012345-6", getDV("80012345") is compared
-                    ' with "6". In "80012345-67" only "6" is compared. If nothing follows the
-                    ' dash, no check is made.
+                    ' The base is everything before the last dash and the check digit is
+                    ' everything after it. For "80012345-6", getDV("80012345") is compared
+                    ' with "6". In "80012345-67" "67" is compared and rejected.
                     rucparte1 = rucfinal.Substring(0, rucfinal.LastIndexOf("-"))
 
                     ' This is true only when at least one character follows the last dash, so
-                    ' "80012345-" skips the check-digit comparison.
+                    ' "80012345-" is refused for lacking the check digit.
                     If rucfinal.LastIndexOf("-") + 1 < Len(rucfinal.Trim) Then
-                        rucparte2 = rucfinal.Substring(rucfinal.LastIndexOf("-") + 1, 1)
+                        rucparte2 = rucfinal.Substring(rucfinal.LastIndexOf("-") + 1)
 
                         rucparte3 = sentFuncion.getDV(rucparte1)
                         If rucparte3 <> rucparte2 Then
@@ -79,6 +78,10 @@ Partial Public Class PresupuestoVentaNeto
                             TextBox2.Focus()
                             GoTo salir
                         End If
+                    Else
+                        Mensaje("Debe ingresar el digito verificador ")
+                        TextBox2.Focus()
+                        GoTo salir
                     End If
 
                     ' The fourth argument selects the field: 0 for RUC, 1 for C.I. The client code
@@ -98,9 +101,9 @@ Partial Public Class PresupuestoVentaNeto
 
             If sino = "SI" Then
                 Dim cedulafinal As String = InputBox("Ingrese el C.I. del Cliente", "Clientes - C.I.", cedula)
-                ' A blank C.I. skips the length and numeric checks and still reaches
-                ' ActualizaRucCI with an empty value.
+                ' A blank C.I. leaves without calling ActualizaRucCI.
                 If cedulafinal.Trim = "" Then
+                    GoTo salir
                 Else
                     If cedulafinal.Length > 20 Then
                         Mensaje("La cantidad de digitos ingresados supera al limite")
@@ -534,6 +537,7 @@ salir:
             msn.lblMensaje.Text = "Estas seguro de marcar el Presupuesto como Perdido?"
             msn.ShowDialog()
             If msn.DialogResult = DialogResult.Yes Then
+                msn.Dispose()
                 ' The selected item's SelectedValue is stored as the reason, with the current user
                 ' and company.
                 If sentPresupuestoVenta.insertarPresupuestoPerdido(TextBox1.Text, UsuCodigo, EmpCodigo, cbx_motivoPPerdido.SelectedValue) Then
