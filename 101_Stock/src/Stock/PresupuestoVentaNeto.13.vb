@@ -46,7 +46,16 @@ Namespace stock
             Dim Iva10 As Decimal
             porcen = TxtMoneda17.Text
 
+            If porcen > 0 Then
+                For j = 0 To detPresupuestoVentas.Rows.Count - 1
+                    codigo = detPresupuestoVentas.Rows(j)("codproducto")
+                    Estado = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codigo, Principal.EmpCodigo, True)
+                    If sentFuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", Estado, Principal.EmpCodigo, True) = "OFE" Then sw = False
+                Next
+            End If
+
             For j = 0 To detPresupuestoVentas.Rows.Count - 1
+                If Not sw Then Exit For
                 codigo = detPresupuestoVentas.Rows(j)("codproducto")
                 Estado = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codigo, Principal.EmpCodigo, True)
                 ' Option Compare Text makes "OFE" match in any letter case. A product on offer
@@ -94,6 +103,15 @@ Namespace stock
                 preciobrutociva = Math.Round(ImporteDescuento, DecimalesSet2, MidpointRounding.AwayFromZero)
 
                 PreciobrutoSinDesc = 0
+                GravadaIva5 = 0
+                Iva5 = 0
+                GravadaIva10 = 0
+                Iva10 = 0
+                PrecioBrutoConIva = 0
+                ImporteBaseIva = 0
+                PrecioGravadaBruta = 0
+                PrecioNetoConIva = 0
+                PrecioNetoConIva1 = 0
                 ' Only the rates 0, 5 and 10 match, so any other rate leaves the split values
                 ' unchanged.
                 Select Case poriva
