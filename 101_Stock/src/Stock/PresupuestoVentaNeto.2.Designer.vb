@@ -35,7 +35,7 @@ Partial Class PresupuestoVentaNeto
         Me.Text = "Presupuesto Ventas-Neto"
     End Sub
 
-    Public Sub New(Optional ByVal presupuestoboutique As Boolean = False)
+    Public Sub New(ByVal presupuestoboutique As Boolean)
         sentFuncion = New Funcion.Funcion()
         sentfuncion2 = New Funcion.Cadenas()
         sentPresupuestoVenta = New SentPresupuestoVenta.PresupuestoVenta()
