@@ -194,7 +194,7 @@ Partial Public Class PresupuestoVentaNeto
 
 
         If CDbl(TxtMoneda6.Text) = 0 Then
-            exenta = exentaCero + precioSinDescuento
+            exenta = exentaCero
         Else
             gravada = precioTotalSinDescuento
             ' This sum of bases plus VAT is written to TxtMoneda6 and stored as GravadaBruta.
