@@ -362,9 +362,9 @@ Partial Public Class PresupuestoVentaNeto
         If TextBox1.Text.Length > 0 Then
             codpresupuesto = TextBox1.Text
 
-            ' Cancelling is refused while any FACTURAAFECTADA row refers to this code, meaning
-            ' payments are applied.
-            If sentFuncion.Maximo("CODVENTA", "FACTURAAFECTADA WHERE CODVENTA = " & codpresupuesto & " ") > 0 Then
+            ' Cancelling is refused while any FACTURAAFECTADA row refers to the sale this quote
+            ' is applied to, meaning payments are applied.
+            If sentFuncion.Maximo("CODVENTA", "FACTURAAFECTADA WHERE CODVENTA = " & sentFuncion.Maximo("CODVENTAS", "PRESUPUESTOVENTAS WHERE CODPRESUPUESTO = " & codpresupuesto & " ") & " ") > 0 Then
                 Mensaje("Esta venta no se puede anular porque ya tiene cobros aplicados")
             Else
 
