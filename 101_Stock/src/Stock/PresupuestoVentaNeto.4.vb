@@ -47,7 +47,7 @@ Partial Public Class PresupuestoVentaNeto
 
         'VERIFICACION DE LA CARGA DEL COMPROBANTE
 
-        If TextBox2.Text = "" Then
+        If TextBox17.Text = "" Then
             Mensaje("Ingrese una Sucursal por favor...")
             TextBox17.Focus()
             Exit Sub
