@@ -414,9 +414,10 @@ Partial Public Class PresupuestoVentaNeto
         Dim c As Short
         Dim Cad As String
         c = Asc(e.KeyChar)
-        Cad = ("0123456789-" + Chr(c))
+        Cad = ("0123456789-*+" + Chr(8) + Chr(13))
         If InStr(Cad, Chr(c), CompareMethod.Text) = 0 Then
             c = 0
+            e.Handled = True
         Else
             If c = 13 Then
                 TextBox7.Focus()
