@@ -68,7 +68,7 @@ Partial Public Class PresupuestoVentaNeto
         If Me.cmdGrabar.Enabled = True Then
 
             ' Option Compare Text makes these caption comparisons ignore case.
-            If cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod." And TextBox2.ReadOnly = False Then
+            If (cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod.") And TextBox2.ReadOnly = False Then
                 TextBox2.Text = TextBox2.Text.ToUpper
                 Label19.Text = ""
                 If TextBox2.Text <> "" Then
@@ -474,11 +474,14 @@ Partial Public Class PresupuestoVentaNeto
                             Exit Sub
                         End If
                     Catch
+                        TextBox4.Text = ""
                     Finally
                         dr.Close()
                     End Try
 
                 Catch ex As Exception
+                    TextBox4.Text = ""
+                    Mensaje(ex.Message)
 
                 End Try
 
