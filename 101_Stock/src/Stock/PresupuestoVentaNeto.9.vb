@@ -191,6 +191,7 @@ Partial Public Class PresupuestoVentaNeto
 
                             TextBox9.Text = ""
                             TextBox9.Focus()
+                            Exit Sub
                         End If
 
                         DecimalCotizacionProducto()
