@@ -70,7 +70,7 @@ Partial Public Class PresupuestoVentaTigre
                         End If
                         ' IsNumeric can accept a leading or trailing minus sign, so the hyphen
                         ' loop below still has to reject "-".
-                        If IsNumeric(CadenaCedula) = False Then
+                        If IsNumeric(CadenaCedula) = False OrElse CadenaCedula.IndexOfAny(New Char() {","c, "."c}) >= 0 Then
                             MsgBox("Nº de C.I. no válido, solo debe ingresar números")
                             TextBox2.Focus()
                             Exit Function
@@ -249,7 +249,7 @@ Partial Public Class PresupuestoVentaTigre
                             CadenaRucGuardar = CadenaRuc.Substring(0, CadenaRuc.LastIndexOf("-"))
 
                             If CadenaRuc.LastIndexOf("-") + 1 < Len(CadenaRuc.Trim) Then
-                                CadenaDigRucGuardar = CadenaRuc.Substring(CadenaRuc.LastIndexOf("-") + 1, 1)
+                                CadenaDigRucGuardar = CadenaRuc.Substring(CadenaRuc.LastIndexOf("-") + 1)
                                 DVRucFuncion = sentFuncion.getDV(CadenaRucGuardar)
                                 If Not DVRucFuncion = CadenaDigRucGuardar Then
                                     MsgBox("El digito verificador ingresado es incorrecto")
