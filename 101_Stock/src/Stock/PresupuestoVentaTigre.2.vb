@@ -99,7 +99,7 @@ Partial Public Class PresupuestoVentaTigre
                 ' is 0, so that client skips the division.
                 If porcentajeaplicadicional <> Nothing Then
                     precioVentaNeto = Math.Round(precioVentaNeto / porcentajeaplicadicional, canDecimales)
-                    precioVentaNeto = sentFuncion.Ajuste(precioVentaNeto / porcentajeaplicadicional, canDecimales)
+                    precioVentaNeto = sentFuncion.Ajuste(precioVentaNeto, canDecimales)
                 Else
                     precioVentaNeto = sentFuncion.Ajuste(precioVentaNeto, canDecimales)
                 End If
