@@ -25,6 +25,7 @@ Partial Public Class PresupuestoVentaTigre
 
         If Me.TextBox9.Text = "" Then
             Mensaje("El codigo ingresado no existe")
+            Me.txtFocus.Text = "nolimpia"
             Me.TextBox9.Focus()
             Return
         End If
@@ -51,6 +52,7 @@ Partial Public Class PresupuestoVentaTigre
 
         If CDbl(Me.TxtMoneda5.Text) > 0 Then
             Mensaje("No está permitido ingresar valores exentos de IVA...!!!")
+            Me.txtFocus.Text = "nolimpia"
             Me.TextBox9.Focus()
             Return
         End If
@@ -270,7 +272,7 @@ Partial Public Class PresupuestoVentaTigre
         End If
 
 
-        If Me.TextBox2.Text = "" Then
+        If Me.TextBox17.Text = "" Then
             Mensaje("Ingrese una Sucursal por favor...")
             Me.TextBox17.Focus()
             Return
