@@ -65,7 +65,7 @@ Partial Public Class PresupuestoVentaTigre
 
     Private Sub TextBox2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox2.KeyPress
         Dim KeyAscii = CShort(Asc(e.KeyChar))
-        Dim caracteres = "0123456789-" + Chr(KeyAscii)
+        Dim caracteres = "0123456789-*+" + Chr(8) + Chr(13)
         If InStr(caracteres, Chr(KeyAscii), vbTextCompare) = 0 Then
             KeyAscii = 0
         Else
@@ -518,13 +518,13 @@ Partial Public Class PresupuestoVentaTigre
                 If TextBox4.Text.Length > 0 Then
                     coddoc = CLng(TextBox3.Tag)
 
-                    xten = sentFuncion.Validar_Tabla("codpresupuesto", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", TextBox4.Text, EmpCodigo & " AND CODCOMPROBANTE = " & coddoc & " ", True)
+                    xten = sentFuncion.Validar_Tabla("codpresupuesto", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", TextBox4.Text.Replace("'", "''"), EmpCodigo & " AND CODCOMPROBANTE = " & coddoc & " ", True)
                     If xten = 0 Then
                         Mensaje("Codigo nuevo")
                     Else
                         'valido que tipo de precio sea el mismo que el del comprobante
                         If cmdGrabar.Text = "&Grabar" Then
-                            con = sentFuncion.Validar_Tabla("TIPOPRECIO", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", TextBox4.Text, EmpCodigo & " AND CODCOMPROBANTE = " & coddoc & " AND TIPOPRECIO = " & tipoPrecio & " ", True)
+                            con = sentFuncion.Validar_Tabla("TIPOPRECIO", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", TextBox4.Text.Replace("'", "''"), EmpCodigo & " AND CODCOMPROBANTE = " & coddoc & " AND TIPOPRECIO = " & tipoPrecio & " ", True)
 
                             If con = 0 Then
                                 If tipoPrecio = 1 Then
@@ -567,7 +567,7 @@ Partial Public Class PresupuestoVentaTigre
                 Else
                     coddoc = CLng(TextBox3.Tag)
                     TextBox4.Text = TextBox4.Text.ToUpper
-                    xten1 = sentFuncion.Validar_Tabla("codpresupuesto", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", TextBox4.Text, EmpCodigo & " AND CODCOMPROBANTE = " & coddoc & " AND TIPOPRECIO = " & tipoPrecio & " ", True)
+                    xten1 = sentFuncion.Validar_Tabla("codpresupuesto", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", TextBox4.Text.Replace("'", "''"), EmpCodigo & " AND CODCOMPROBANTE = " & coddoc & " AND TIPOPRECIO = " & tipoPrecio & " ", True)
                     TextBox1.Text = CStr(xten1)
                     If xten1 = 0 Then
                         Mensaje("COMPROBANTE NO EXISTE O NO CORRESPONDE A ESTE TIPO DE PRESUPUESTO!!!")
@@ -584,7 +584,7 @@ Partial Public Class PresupuestoVentaTigre
 
         End If
         cant = CLng(TextBox3.Tag)
-        ven = sentFuncion.Validar_Tabla("codpresupuesto", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", TextBox4.Text, EmpCodigo & " AND CODCOMPROBANTE = " & cant & " ", True)
+        ven = sentFuncion.Validar_Tabla("codpresupuesto", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", TextBox4.Text.Replace("'", "''"), EmpCodigo & " AND CODCOMPROBANTE = " & cant & " ", True)
 
         If ven = "0" Then
             TextBox2.ReadOnly = False
