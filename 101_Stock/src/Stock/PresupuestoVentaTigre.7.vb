@@ -128,11 +128,12 @@ Partial Public Class PresupuestoVentaTigre
                                 Exit Sub
                             End If
                         End If
-                        ' Processing continues after this message.
+                        ' Processing stops after this message.
                         If TextBox19.Tag = 0 Then
                             Mensaje("Este producto ya está INACTIVO...")
                             TextBox9.Text = ""
                             TextBox9.Focus()
+                            Exit Sub
                         End If
                         Call DecimalCotizacionProducto()
                         TxtMoneda19.TextoSQL(TxtMoneda19.Text)
@@ -332,6 +333,7 @@ Partial Public Class PresupuestoVentaTigre
                     If preciodet < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido") ' no modifica el precio  
                         TxtMoneda4.Text = precioventalista
+                        preciodet = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
