@@ -14,7 +14,7 @@ Partial Public Class PresupuestoVentaTigre
             If RadioButton4.Checked = True Then TextBox11.Text = 0 Else TextBox11.Text = 1     '0=iva incluido,1=iva no incluido
 
         Else
-            If cmdGrabar.Text = "&Grabar" And cmdGrabar.Text = "&GrabarMod." Then
+            If cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod." Then
                 If detPresupuestoVentas.Rows.Count > 0 Then Mensaje("Solo puede definir antes de cargar el detalle...")
             End If
         End If
@@ -192,7 +192,7 @@ Partial Public Class PresupuestoVentaTigre
         campo = campo.Replace(",", ".")
 
         ' A rate of 0 would divide by zero in the price expression, so it becomes 1.
-        If campo = "0" Then
+        If NumeroSql(campo, campo) AndAlso Decimal.Parse(campo, Globalization.CultureInfo.InvariantCulture) = 0 Then
             campo = "1"
         End If
         ' Only a value that parses as a number is put into the SQL string. On failure the search
@@ -322,14 +322,14 @@ Inicio:
                         p_precio = txtPrecio.Text
                         ' Setting r to 5 makes the counter pass 5 after this loop, so no later
                         ' pass starts.
-                        r = 5
+                        r = 5 : Exit For
                     End If
                 Case 2
                     If detPrecio.Rows(i).Item("codtipocliente") = tipocliente And detPrecio.Rows(i).Item("codmoneda") = TextBox6.Tag Then
                         txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                         txtPrecio.TextoSQL(txtPrecio.Text)
                         p_precio = txtPrecio.Text
-                        r = 5
+                        r = 5 : Exit For
                     End If
                 Case 3
                     If detPrecio.Rows(i).Item("codtipocliente") = tipocliente And detPrecio.Rows(i).Item("codmoneda") = TextBox15.Tag Then
@@ -340,7 +340,7 @@ Inicio:
                         ' zero here.
                         txtPrecio.Text = sentFuncion.Ajuste((precio * Decimal2) / Decimal1, canDecimales)
                         p_precio = txtPrecio.Text
-                        r = 5
+                        r = 5 : Exit For
                     End If
                 Case 4
                     If detPrecio.Rows(i).Item("codtipocliente") = tipocliente And detPrecio.Rows(i).Item("codmoneda") = TextBox16.Tag Then
@@ -349,7 +349,7 @@ Inicio:
 
                         txtPrecio.Text = sentFuncion.Ajuste((precio * Decimal2) / Decimal1, canDecimales)
                         p_precio = txtPrecio.Text
-                        r = 5
+                        r = 5 : Exit For
                     End If
                 Case 5
                     If detPrecio.Rows(i).Item("codtipocliente") = tipocliente Then
