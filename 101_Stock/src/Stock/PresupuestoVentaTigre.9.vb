@@ -35,11 +35,11 @@ Partial Public Class PresupuestoVentaTigre
                     End If
                 End If
 
-                If nodo.Attributes.GetNamedItem("key").Value = "PresupuestoVentaColor1" Then
+                If nodo.Attributes.GetNamedItem("key").Value = "PresupuestoVentaColor1" Or nodo.Attributes.GetNamedItem("key").Value = "PresupuestoVentasColor1" Then
                     TopLeftColor.Color = System.Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
-                If nodo.Attributes.GetNamedItem("key").Value = "PresupuestoVentaColor2" Then
+                If nodo.Attributes.GetNamedItem("key").Value = "PresupuestoVentaColor2" Or nodo.Attributes.GetNamedItem("key").Value = "PresupuestoVentasColor2" Then
                     BottomRightColor.Color = System.Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
@@ -245,9 +245,9 @@ Partial Public Class PresupuestoVentaTigre
                         ' - 20 = 180 in the example above.
                         detPresupuestoVentas.Rows(i)("precioventaneto") = detPresupuestoVentas.Rows(i)("precioventabruto") - DesPorDesc
 
-                        ' PrecioVenta holds the gross price from before the discount, and this is
+                        ' PrecioVenta holds the gross price less the per-unit discount, and this is
                         ' the value compared with cost below.
-                        PrecioVenta = CDec(detPresupuestoVentas.Rows(i)("precioventabruto"))
+                        PrecioVenta = CDec(detPresupuestoVentas.Rows(i)("precioventabruto")) - DesPorDesc
 
                         If detPresupuestoVentas.Rows(i)("poriva") > 0 Then
                             ' When TextBox11 is 1, the net price is treated as already including
@@ -276,13 +276,16 @@ Partial Public Class PresupuestoVentaTigre
                         PrecioCosto = sentFuncion.Ajuste(CDec(PrecioCosto * CDbl(TxtMoneda15.Text) / CDbl(TxtMoneda1.Text)), canDecimales)
                         PrecioCostoConIva = PrecioCosto + ((PrecioCosto * poriva) / 100)
                         PrecioCostoConIva = sentFuncion.Ajuste(PrecioCostoConIva, canDecimales)
-                        ' Answering NO or leaving it blank leaves the whole handler. Later rows
-                        ' keep their old discount, and totals are not recomputed for this row.
-                        If PrecioVenta < PrecioCostoConIva Then
+                        ' Answering NO or leaving it blank sets the discount back to zero on every
+                        ' row and leaves the handler.
+                        If porcen > 0 And PrecioVenta < PrecioCostoConIva Then
                             mensajecosto()
                             If sino = "NO" Or sino = "" Then
                                 Me.TextBox10.Text = ""
                                 Me.TxtMoneda4.Text = ""
+                                porcen = 0
+                                Me.TxtMoneda17.Text = 0
+                                TxtMoneda17_Validated(Me, Nothing)
                                 Me.TextBox9.Focus()
                                 Exit Sub
 
@@ -297,6 +300,7 @@ Partial Public Class PresupuestoVentaTigre
                         Mensaje("No puede otorgar descuentos, hay productos en oferta")
                         Me.porcen = 0
                         Me.TxtMoneda17.Text = "0"
+                        TxtMoneda17_Validated(Me, Nothing)
                         Me.TxtMoneda17.Focus()
                     Else
 
@@ -483,10 +487,10 @@ Partial Public Class PresupuestoVentaTigre
                 ' The part before the last hyphen is checked against getDV. Example: "1234567-8"
                 ' gives "1234567" and digit "8".
                 parte1 = rucs.Substring(0, rucs.LastIndexOf("-"))
-                ' The check digit is compared only when something follows the hyphen, and only its
-                ' first character is used. "1234567-" passes with no check.
+                ' The check digit is compared only when something follows the hyphen, and everything
+                ' after the hyphen is used. "1234567-" passes with no check.
                 If rucs.LastIndexOf("-") + 1 < Len(rucs.Trim) Then
-                    digito = rucs.Substring(rucs.LastIndexOf("-") + 1, 1)
+                    digito = rucs.Substring(rucs.LastIndexOf("-") + 1)
                     digitoverificador = sentFuncion.getDV(parte1)
                     If digitoverificador <> digito Then
                         Mensaje("El digito verificador ingresado es incorrecto")
