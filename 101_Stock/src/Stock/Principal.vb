@@ -199,7 +199,7 @@ Module Principal
             dr = objConfiguracion.BuscarConfiguracion(EmpCodigo)
             Try
                 ' A column that fails to convert, such as a NULL into a String, leaves the loop
-                ' through the empty Catch. The fields after it stay unset and no message is shown.
+                ' through the Catch, which shows the error. The fields after it stay unset.
                 While dr.Read
 
                     MONEDA1 = dr("MONEDA1")
@@ -256,7 +256,8 @@ Module Principal
                     FORMATOCUENTA = dr("FORMATOCUENTA")
 
                 End While
-            Catch
+            Catch ex As Exception
+                MsgBox(ex.ToString)
             Finally
                 dr.Close()
             End Try
@@ -493,12 +494,12 @@ Module Principal
             Try
                 While dr.Read
                     ' The temporary accounts do not map in order: 1 is cost, 2 is supplier, 3 is
-                    ' customer and 4 is sales.
-                    CUENTAMERCADERIA = dr("CUENTACOMPRA")
-                    CUENTACOSTO = dr("CUENTATEMPORAL1")
-                    CUENTAVENTA = dr("CUENTATEMPORAL4")
-                    CUENTAPROVEEDOR = dr("CUENTATEMPORAL2")
-                    CUENTACLIENTE = dr("CUENTATEMPORAL3")
+                    ' customer and 4 is sales. An account not set up (NULL) is read as empty.
+                    CUENTAMERCADERIA = dr("CUENTACOMPRA").ToString
+                    CUENTACOSTO = dr("CUENTATEMPORAL1").ToString
+                    CUENTAVENTA = dr("CUENTATEMPORAL4").ToString
+                    CUENTAPROVEEDOR = dr("CUENTATEMPORAL2").ToString
+                    CUENTACLIENTE = dr("CUENTATEMPORAL3").ToString
                     IVA_VENTAS = dr("IVA_VENTAS")
                     IRE_VENTAS = dr("IRE_VENTAS")
                     IRP_RSP_VENTAS = dr("IRP_RSP_VENTAS")
@@ -508,7 +509,8 @@ Module Principal
                     IRP_RSP_COMPRAS = dr("IRP_RSP_COMPRAS")
                     NOIMPUTA_COMPRAS = dr("NOIMPUTA_COMPRAS")
                 End While
-            Catch
+            Catch ex As Exception
+                MsgBox(ex.ToString)
             Finally
                 dr.Close()
             End Try
@@ -632,10 +634,11 @@ Module Principal
                                    '--Parte de Exportacion del reporte a pdf 
                                    '-------------------------------------------------'
                                    logger.Register("--Exportando el reporte a pdf")
-                                   ' The collector printed on the PDF comes from the session's
-                                   ' NumCobrador, not from num_cob.
-                                   Dim cobrador = funcion.Descripcion_Tabla("DESCOBRADOR", "COBRADOR", "NUMCOBRADOR", NumCobrador, EmpCodigo)
-                                   Dim archivoPDF As String = info.ImprimirTicket_NUEVO_EMAIL(CodVenta, SucCodigo, FIRMADO_SIFEN, EmpCodigo, UsuCodigo, IpMaquina, cobrador)
+                                   ' The collector and the branch printed on the PDF are the
+                                   ' sale's: num_cob, looked up above, and its CODSUCURSAL.
+                                   Dim cobrador = funcion.Descripcion_Tabla("DESCOBRADOR", "COBRADOR", "NUMCOBRADOR", num_cob, EmpCodigo)
+                                   Dim codSucursal As Int64 = funcion.Validar_Tabla("CODSUCURSAL", "VENTAS", "CODVENTA", CStr(CodVenta), EmpCodigo)
+                                   Dim archivoPDF As String = info.ImprimirTicket_NUEVO_EMAIL(CodVenta, codSucursal, FIRMADO_SIFEN, EmpCodigo, UsuCodigo, IpMaquina, cobrador)
                                    '--------------------------------------------------------------------------------
                                    listaAdjuntos.Add(archivoPDF)
                                    ' The signed XML is written to the current working directory,
