@@ -34,7 +34,12 @@ Public Class PrintManager
         ' later.
         If printQueue.Count = 1 AndAlso currentJob Is Nothing Then
             currentJob = printQueue.Dequeue()
-            printDocument.Print()
+            Try
+                printDocument.Print()
+            Catch
+                currentJob = Nothing
+                Throw
+            End Try
         End If
     End Sub
 
