@@ -177,8 +177,10 @@ Partial Public Class ProcesadoraTarjeta
     ''' </summary>
     Private Sub VerificarDatos()
         If CargarDatos = True Then
+            Dim posicion As Integer = Me.BindingContext(dtCodigo).Position
             dtCodigo.Rows.Clear()
             dtCodigo = SentFeriados.DsRecorrerCodigoProcesadoraTarjeta(EmpCodigo)
+            Me.BindingContext(dtCodigo).Position = posicion
             AsignarDataBinds()
             CargarDatos = False
         End If
@@ -420,6 +422,7 @@ Partial Public Class ProcesadoraTarjeta
                 End If
 
             End If
+            frmM.Dispose()
         End If
         Me.cmdNuevo.Focus()
     End Sub
