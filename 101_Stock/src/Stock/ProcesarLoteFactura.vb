@@ -212,10 +212,12 @@ Partial Public Class ProcesarLoteFactura
             Mensaje(textoMensaje)
 
             Dim oVtaDe As New VentaDE(EmpCodigo)
-            ' The lambda reads txtSucursal.Text and txtComprobante.Tag when the task runs, not
-            ' when it is created. The Tag is the CODCOMPROBANTE set by txtComprobante_Validated or
+            ' txtSucursal.Text and txtComprobante.Tag are read here, on the form's thread, before
+            ' the task is created. The Tag is the CODCOMPROBANTE set by txtComprobante_Validated or
             ' the '*' lookup.
-            th = New Threading.Tasks.Task(Sub() oVtaDe.ProcesarFacturaElectronicaAsincrono(tabla, txtSucursal.Text.Trim, txtComprobante.Tag, False, "", CType(0, VentaDE.FormaDeEnvío)))
+            Dim sucursal As String = txtSucursal.Text.Trim
+            Dim codComprobante As Object = txtComprobante.Tag
+            th = New Threading.Tasks.Task(Sub() oVtaDe.ProcesarFacturaElectronicaAsincrono(tabla, sucursal, codComprobante, False, "", CType(0, VentaDE.FormaDeEnvío)))
             th.Start()
         Else
             Return
@@ -233,8 +235,8 @@ Partial Public Class ProcesarLoteFactura
         Dim topIndex As Integer = Math.Floor(dt.Rows.Count / maxRowCount)
 
         For i As Integer = 0 To topIndex
-            If dt.Rows.Count > maxRowCount Then
-                Dim chunkTable = New DataTable()
+            If dt.Rows.Count >= maxRowCount Then
+                Dim chunkTable = dt.Clone()
                 ' Rows are taken from the top index down, so each chunk holds its rows in reverse
                 ' order. Removing from the top index down keeps the lower indices valid while the
                 ' loop runs.
@@ -600,11 +602,15 @@ Partial Public Class ProcesarLoteFactura
         If key_ascci = 42 Then
             ' Uses txtComprobante.Tag in the filter, so a voucher type should be chosen first. The
             ' chosen invoice number comes back in the description field.
-            Buscar_Tabla("VENTAS", "NUMVENTA", "CODVENTA", "FECHAVENTA", "FACTURA", " CODCOMPROBANTE = " & Me.txtComprobante.Tag & " AND CODEMPRESA = ", "", "", "", "", "", "", "", "", "", "", "")
-            If Campo_clave_tablas <> 0 Then
+            If txtComprobante.Tag Is Nothing OrElse txtComprobante.Tag.ToString.Trim = "" Then
+                Mensaje("Ingrese Tipo de Comprobante")
+            Else
+                Buscar_Tabla("VENTAS", "NUMVENTA", "CODVENTA", "FECHAVENTA", "FACTURA", " CODCOMPROBANTE = " & Me.txtComprobante.Tag & " AND CODEMPRESA = ", "", "", "", "", "", "", "", "", "", "", "")
+                If Campo_clave_tablas <> 0 Then
 
-                txtDesdeFac.Tag = Campo_clave_tablas
-                txtDesdeFac.Text = Campo_descripcion_tablas
+                    txtDesdeFac.Tag = Campo_clave_tablas
+                    txtDesdeFac.Text = Campo_descripcion_tablas
+                End If
             End If
             key_ascci = 0
         End If
@@ -634,11 +640,15 @@ Partial Public Class ProcesarLoteFactura
 
         'si  presiona multiplicacion
         If key_ascci = 42 Then
-            Buscar_Tabla("VENTAS", "NUMVENTA", "CODVENTA", "FECHAVENTA", "FACTURA", " CODCOMPROBANTE = " & Me.txtComprobante.Tag & " AND CODEMPRESA = ", "", "", "", "", "", "", "", "", "", "", "")
-            If Campo_clave_tablas <> 0 Then
+            If txtComprobante.Tag Is Nothing OrElse txtComprobante.Tag.ToString.Trim = "" Then
+                Mensaje("Ingrese Tipo de Comprobante")
+            Else
+                Buscar_Tabla("VENTAS", "NUMVENTA", "CODVENTA", "FECHAVENTA", "FACTURA", " CODCOMPROBANTE = " & Me.txtComprobante.Tag & " AND CODEMPRESA = ", "", "", "", "", "", "", "", "", "", "", "")
+                If Campo_clave_tablas <> 0 Then
 
-                txtHastaFac.Tag = Campo_clave_tablas
-                txtHastaFac.Text = Campo_descripcion_tablas
+                    txtHastaFac.Tag = Campo_clave_tablas
+                    txtHastaFac.Text = Campo_descripcion_tablas
+                End If
             End If
             key_ascci = 0
         End If
