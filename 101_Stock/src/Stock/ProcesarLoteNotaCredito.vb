@@ -106,6 +106,8 @@ Partial Public Class ProcesarLoteNotaCredito
     ''' updated, and no new "add" nodes are created.
     ''' </summary>
     Private Sub _Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
         ' Leemos el archivo de configuracion
         Dim assem As [Assembly] = [Assembly].GetExecutingAssembly()
         Dim archivoConfiguracion As String = assem.Location
@@ -199,6 +201,9 @@ Partial Public Class ProcesarLoteNotaCredito
         Dim list As DataTable
         Dim Devolucion As New SentDevolucion.Devolucion
         list = Devolucion.NotaCreditoElectronicasPorPeriodo(condicion, EmpCodigo)
+        If list Is Nothing Then
+            Exit Sub
+        End If
 
         If MsgBox("Se procesaran " & list.Rows.Count & " comprobantes, desea continuar?", MsgBoxStyle.Information + MsgBoxStyle.YesNo, "Facturacion Electronica") = MsgBoxResult.No Then
             Exit Sub
@@ -213,6 +218,9 @@ Partial Public Class ProcesarLoteNotaCredito
             ' RunSynchronously runs the task on the calling thread, so the window stays busy until
             ' the whole batch has been sent.
             tarea.RunSynchronously()
+            If tarea.IsFaulted Then
+                MsgBox(tarea.Exception.GetBaseException.Message, MsgBoxStyle.Critical, "Facturacion Electronica")
+            End If
         End If
     End Sub
     Private Sub cmdLimpiar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLimpiar.Click
@@ -524,6 +532,11 @@ Partial Public Class ProcesarLoteNotaCredito
         End If
         If KeyAscii = 42 Then
             ' The list is filtered by the receipt type held in txtComprobante.Tag.
+            If Convert.ToString(txtComprobante.Tag) = "" Then
+                Mensaje("Ingrese Tipo de Comprobante")
+                e.Handled = True
+                Exit Sub
+            End If
             Buscar_Tabla("VENTAS", "NUMVENTA", "CODVENTA", "FECHAVENTA", "FACTURA", " CODCOMPROBANTE = " & txtComprobante.Tag & " AND CODEMPRESA = ", "", "", "", "", "", "", "", "", "", "", "")
             If Campo_clave_tablas <> 0 Then
                 txtDesdeFac.Tag = Campo_clave_tablas
@@ -550,6 +563,11 @@ Partial Public Class ProcesarLoteNotaCredito
             End If
         End If
         If KeyAscii = 42 Then
+            If Convert.ToString(txtComprobante.Tag) = "" Then
+                Mensaje("Ingrese Tipo de Comprobante")
+                e.Handled = True
+                Exit Sub
+            End If
             Buscar_Tabla("VENTAS", "NUMVENTA", "CODVENTA", "FECHAVENTA", "FACTURA", " CODCOMPROBANTE = " & txtComprobante.Tag & " AND CODEMPRESA = ", "", "", "", "", "", "", "", "", "", "", "")
             If Campo_clave_tablas <> 0 Then
                 txtHastaFac.Tag = Campo_clave_tablas
