@@ -239,7 +239,9 @@ Partial Public Class ProcesarLoteNotaDebito
                 Dim Accion = Sub() dvDE.ProcesarFacturaElectronicaAsincrono(dt, .txtSucursal.Text.Trim, CInt(.txtComprobante.Tag), False, "")
                 ' RunSynchronously runs the delegate on the calling UI thread, so the form stays
                 ' blocked until the batch call returns.
-                Call New Task(Accion).RunSynchronously()
+                Dim Tarea As New Task(Accion)
+                Tarea.RunSynchronously()
+                If Tarea.IsFaulted Then MsgBox(Tarea.Exception.GetBaseException.Message, MsgBoxStyle.Critical, "Facturacion Electronica")
             End If
         End With
     End Sub
@@ -569,7 +571,7 @@ Partial Public Class ProcesarLoteNotaDebito
 "CODVENTA",
 "FECHAVENTA",
 "FACTURA",
-" CODCOMPROBANTE = " & Me.txtComprobante.Tag & " AND CODEMPRESA = ",
+" CODCOMPROBANTE = " & If(Me.txtComprobante.Tag, 0) & " AND CODEMPRESA = ",
 "", "", "", "", "", "", "", "", "", "", "")
             If Not Campo_clave_tablas = 0 Then
                 Me.txtDesdeFac.Tag = Campo_clave_tablas
@@ -599,7 +601,7 @@ Partial Public Class ProcesarLoteNotaDebito
 "CODVENTA",
 "FECHAVENTA",
 "FACTURA",
-" CODCOMPROBANTE = " & Me.txtComprobante.Tag & " AND CODEMPRESA = ",
+" CODCOMPROBANTE = " & If(Me.txtComprobante.Tag, 0) & " AND CODEMPRESA = ",
 "", "", "", "", "", "", "", "", "", "", "")
             If Not Campo_clave_tablas = 0 Then
                 Me.txtHastaFac.Tag = Campo_clave_tablas
