@@ -258,7 +258,7 @@ Partial Public Class ProcesarLoteRemision
         For index = 0 To dtCount
 
             If dt.Rows.Count > maxRowCount Then
-                Dim newDt As New DataTable
+                Dim newDt As DataTable = dt.Clone()
                 'transfer rows from the original datatable to new one
                 For rowIndex = maxRowCount - 1 To 0 Step -1
                     newDt.ImportRow(dt.Rows(rowIndex))
@@ -267,6 +267,7 @@ Partial Public Class ProcesarLoteRemision
                 resultDt.Add(newDt.Copy())
             Else
                 resultDt.Add(dt.Copy())
+                Exit For
             End If
 
         Next
@@ -351,16 +352,19 @@ Partial Public Class ProcesarLoteRemision
         If Me.txtComprobante.Text.Trim = "" Then
             Mensaje("Ingrese Tipo de Comprobante")
             Me.txtComprobante.Focus()
+            Return False
         End If
 
         If Me.txtPtoExpedicion.Text.Trim = "" Then
             Mensaje("Ingrese Punto de Expedicion")
             Me.txtPtoExpedicion.Focus()
+            Return False
         End If
 
         If Me.txtSucursal.Text.Trim = "" Then
             Mensaje("Ingrese Sucursal")
             Me.txtSucursal.Focus()
+            Return False
         End If
 
         Return True
@@ -596,7 +600,11 @@ Partial Public Class ProcesarLoteRemision
         End If
 
         If TeclaAscii = 42 Then
-            Buscar_Tabla("VENTAS", "NUMVENTA", "CODVENTA", "FECHAVENTA", "FACTURA", " CODCOMPROBANTE = " & txtComprobante.Tag & " AND CODEMPRESA = ")
+            If chk_ConFactura.Checked Then
+                Buscar_Tabla("VENTAS V JOIN VENTASENTREGA VE ON VE.CODVENTA = V.CODVENTA", "MAX(NUMREMISION)", "MAX(V.CODVENTA)", "MAX(FECHAENTREGA)", "REMISION", " VE.CODCOMPROBANTE = " & txtComprobante.Tag & " AND V.CODEMPRESA = ", "NUMREMISION")
+            Else
+                Buscar_Tabla("VENTAS", "NUMVENTA", "CODVENTA", "FECHAVENTA", "FACTURA", " CODCOMPROBANTE = " & txtComprobante.Tag & " AND CODEMPRESA = ")
+            End If
             If Campo_clave_tablas <> 0 Then
                 txtHastaFac.Tag = Campo_clave_tablas
                 txtHastaFac.Text = Campo_descripcion_tablas
