@@ -107,10 +107,10 @@ Partial Public Class ProcesoActualizacionCostosCambio
                     End If
                 End If
 
-                If xmlNodoItem.Attributes.GetNamedItem("key").Value = "OrdenCompraColor1" Then
+                If xmlNodoItem.Attributes.GetNamedItem("key").Value = "ProcesoActualizacionCostosCambioColor1" Then
                     TopLeftColor.Color = Color.FromName(xmlNodoItem.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If xmlNodoItem.Attributes.GetNamedItem("key").Value = "OrdenCompraColor2" Then
+                If xmlNodoItem.Attributes.GetNamedItem("key").Value = "ProcesoActualizacionCostosCambioColor2" Then
                     BottomRightColor.Color = Color.FromName(xmlNodoItem.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
@@ -734,10 +734,10 @@ Partial Public Class ProcesoActualizacionCostosCambio
                 Mensaje("No se han procesado registros, Por favor verifique !!")
             Case 1
                 Mensaje("Se ha actualizado " & resultado & " registro exitosamente !!")
-            Case Is >= 2
-                Mensaje("Se han actualizado " & resultado & " registros exitosamente !!")
             Case "1000000001"
                 Mensaje("La actualización no se ha procesado, vuelva a intentarlo")
+            Case Is >= 2
+                Mensaje("Se han actualizado " & resultado & " registros exitosamente !!")
         End Select
     End Sub
 
