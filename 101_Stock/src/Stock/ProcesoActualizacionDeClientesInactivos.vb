@@ -89,10 +89,10 @@ Partial Public Class ProcesoActualizacionDeClientesInactivos
                         Me.WindowState = System.Windows.Forms.FormWindowState.Normal
                     End If
                 End If
-                If xn.Attributes.GetNamedItem("key").Value = "PaisColor1" Then
+                If xn.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
                     TopLeftColor.Color = Drawing.Color.FromName(xn.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If xn.Attributes.GetNamedItem("key").Value = "PaisColor2" Then
+                If xn.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
                     BottomRightColor.Color = Drawing.Color.FromName(xn.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
@@ -702,7 +702,7 @@ Partial Public Class ProcesoActualizacionDeClientesInactivos
     End Sub
 
     Private Sub TxtMoneda1_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtMoneda1.Validated
-        TxtMoneda1.TxtMonedaDecimales = CANDECIMALESCANTIDAD
+        TxtMoneda1.TxtMonedaDecimales = CANDECIMALESIMPORTE
     End Sub
 
     ''' <summary>
@@ -851,7 +851,8 @@ Partial Public Class ProcesoActualizacionDeClientesInactivos
 
     ''' <summary>
     ''' 42 is the code of '*'. Characters outside the list are swallowed. A slash is added before
-    ''' the next character once the text reaches 2 or 5 characters, so typing 1, 2, 3 gives "12/3".
+    ''' the next character other than a slash or Enter once the text reaches 2 or 5 characters, so
+    ''' typing 1, 2, 3 gives "12/3".
     ''' MaxLength 10 fits a full dd/MM/yyyy date.
     ''' </summary>
     Private Sub TextBox15_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox15.KeyPress
@@ -861,7 +862,7 @@ Partial Public Class ProcesoActualizacionDeClientesInactivos
         If InStr(textoValido, Chr(key)) = 0 Then
             key = 0
         Else
-            If key <> Keys.Back And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+            If key <> Keys.Back And key <> 47 And key <> Keys.Enter And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
                 TextBox15.AppendText("/")
             End If
             If key = Keys.Enter Then
@@ -885,7 +886,7 @@ Partial Public Class ProcesoActualizacionDeClientesInactivos
             Case Keys.Up
                 TextBox6.Focus()
             Case Keys.Down
-                TextBox15.Focus()
+                TextBox1.Focus()
         End Select
 
 
@@ -966,9 +967,10 @@ Partial Public Class ProcesoActualizacionDeClientesInactivos
         Dim validaSaldo As Long = 0
         Dim noProcesado As Long = 0
         Dim procesado As Long = 0
+        Dim CodClientes As System.Data.Common.DbDataReader = Nothing
 
         Try
-            Dim CodClientes As System.Data.Common.DbDataReader = Await Task.Run(Function() sentsaldocliente.recorrerCliente(fecha, nuevoCodVend))
+            CodClientes = Await Task.Run(Function() sentsaldocliente.recorrerCliente(fecha, nuevoCodVend))
 
             ' A Nothing reader is reported as a connection problem, and nothing is counted or
             ' shown as processed.
@@ -1008,6 +1010,8 @@ Partial Public Class ProcesoActualizacionDeClientesInactivos
         Catch ex As Exception
             Mensaje("Error durante el procesamiento de clientes: " & ex.Message)
 
+        Finally
+            If CodClientes IsNot Nothing AndAlso Not CodClientes.IsClosed Then CodClientes.Close()
         End Try
 
     End Sub
