@@ -356,9 +356,9 @@ Partial Public Class ProcesoActualizacionLimiteCredito
             End If
             If TextBox6.Text.Trim.Length <> 0 And TextBox5.Text.Trim.Length = 0 Then
                 If IsNumeric(TextBox6.Text.Trim) Then
-                    condiciones = condiciones + "AND C.NUMCLIENTE <= " & TextBox6.Text.Trim & " "
+                    condiciones = condiciones + "AND C.NUMCLIENTE >= " & TextBox6.Text.Trim & " "
                 Else
-                    condiciones = condiciones + "AND C.NUMCLIENTE <= '" & TextBox6.Text.Trim.Replace("'", "''") & "' "
+                    condiciones = condiciones + "AND C.NUMCLIENTE >= '" & TextBox6.Text.Trim.Replace("'", "''") & "' "
                 End If
             End If
             If TextBox6.Text.Trim.Length = 0 And TextBox5.Text.Trim.Length <> 0 Then
@@ -380,9 +380,9 @@ Partial Public Class ProcesoActualizacionLimiteCredito
             End If
             If TextBox7.Text.Trim.Length <> 0 And TextBox10.Text.Trim.Length = 0 Then
                 If IsNumeric(TextBox7.Text.Trim) Then
-                    condiciones = condiciones + "AND VN.NUMVENDEDOR <= " & TextBox7.Text.Trim & " "
+                    condiciones = condiciones + "AND VN.NUMVENDEDOR >= " & TextBox7.Text.Trim & " "
                 Else
-                    condiciones = condiciones + "AND VN.NUMVENDEDOR <= '" & TextBox7.Text.Trim.Replace("'", "''") & "' "
+                    condiciones = condiciones + "AND VN.NUMVENDEDOR >= '" & TextBox7.Text.Trim.Replace("'", "''") & "' "
                 End If
             End If
             If TextBox7.Text.Trim.Length = 0 And TextBox10.Text.Trim.Length <> 0 Then
@@ -733,7 +733,7 @@ Partial Public Class ProcesoActualizacionLimiteCredito
     End Sub
 
     Private Sub TxtMoneda1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMoneda1.Validated
-        TxtMoneda1.TxtMonedaDecimales = Principal.CANDECIMALESCANTIDAD
+        TxtMoneda1.TxtMonedaDecimales = Principal.CANDECIMALESIMPORTE
     End Sub
 #End Region
 
