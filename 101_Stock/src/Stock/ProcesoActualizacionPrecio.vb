@@ -836,7 +836,7 @@ Partial Public Class ProcesoActualizacionPrecio
         If TxtMoneda1.Text.Trim.Length = 0 Then
             Mensaje("Por favor, Ingrese el porcentaje a ser Procesado")
             TxtMoneda1.Focus()
-        ElseIf Val(TxtMoneda1.Text) = 0 Then
+        ElseIf Val(TxtMoneda1.Text.Replace(".", "").Replace(",", ".")) = 0 Then
             Mensaje("Error, El valor de este campo no puede ser 0")
             TxtMoneda1.Focus()
         ElseIf TxtMoneda3.Text.Trim.Length = 0 Then
@@ -879,10 +879,10 @@ Partial Public Class ProcesoActualizacionPrecio
                 Mensaje("No se han procesado ningún registro, Por favor verifique !!")
             Case 1
                 Mensaje("Se ha actualizado " & respuesta & " registro exitosamente !!")
-            Case Is >= 2
-                Mensaje("Se han actualizado " & respuesta & " registros exitosamente !!")
             Case "1000000001"
                 Mensaje("La actualización no se ha procesado, vuelva a intentarlo")
+            Case Is >= 2
+                Mensaje("Se han actualizado " & respuesta & " registros exitosamente !!")
         End Select
 
     End Sub
