@@ -83,10 +83,10 @@ Partial Public Class ProcesoActualizacionPrecioCambio
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If xmlNode.Attributes.GetNamedItem("key").Value = "OrdenCompraColor1" Then
+                If xmlNode.Attributes.GetNamedItem("key").Value = "ProcesoActualizacionPrecioCambioColor1" Then
                     TopLeftColor.Color = Color.FromName(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If xmlNode.Attributes.GetNamedItem("key").Value = "OrdenCompraColor2" Then
+                If xmlNode.Attributes.GetNamedItem("key").Value = "ProcesoActualizacionPrecioCambioColor2" Then
                     BottomRightColor.Color = Color.FromName(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
@@ -706,10 +706,10 @@ Partial Public Class ProcesoActualizacionPrecioCambio
                 Mensaje("No se han procesado ningún registro, Por favor verifique !!")
             Case 1
                 Mensaje("Se ha actualizado " & resultadoProceso & " registro exitosamente !!")
-            Case Is >= 2
-                Mensaje("Se han actualizado " & resultadoProceso & " registros exitosamente !!")
             Case CLng("1000000001")
                 Mensaje("La actualización no se ha procesado, vuelva a intentarlo")
+            Case Is >= 2
+                Mensaje("Se han actualizado " & resultadoProceso & " registros exitosamente !!")
             Case Else
         End Select
     End Sub
