@@ -394,7 +394,7 @@ Partial Public Class ProcesoEliminarAjustes
         End If
 
         If intkey = 42 Then
-            Mensaje(Fecha1.Mensaje)
+            Mensaje(Fecha2.Mensaje)
         End If
     End Sub
 
@@ -665,7 +665,7 @@ Partial Public Class ProcesoEliminarAjustes
             TextBox6.Focus()
             Exit Sub
         End If
-        If TextBox1.Text.Trim = "" And TextBox2.Text.Trim <> "" Then
+        If TextBox1.Text.Trim <> "" And TextBox2.Text.Trim <> "" Then
             If TextBox2.Text.Trim <> TextBox1.Text.Trim Then
                 Mensaje("Las sucursales no pueden ser distintas, verifique!")
                 TextBox2.Focus()
@@ -673,7 +673,7 @@ Partial Public Class ProcesoEliminarAjustes
             Else
             End If
         End If
-        If TextBox5.Text.Trim = "" And TextBox6.Text.Trim <> "" Then
+        If TextBox5.Text.Trim <> "" And TextBox6.Text.Trim <> "" Then
             If TextBox6.Text.Trim <> TextBox5.Text.Trim Then
                 Mensaje("Los comprobantes no pueden ser distintos, verifique!")
                 TextBox6.Focus()
@@ -692,7 +692,7 @@ Partial Public Class ProcesoEliminarAjustes
             Exit Sub
         End If
         ' CDate parses with the current culture and throws if the field text is not a date.
-        If CDate(Fecha1.Text).Month <> CDate(Fecha2.Text).Month Then
+        If CDate(Fecha1.Text).Month <> CDate(Fecha2.Text).Month Or CDate(Fecha1.Text).Year <> CDate(Fecha2.Text).Year Then
             Mensaje("Solo se puede procesar rangos dentro del mismo mes, verifique!")
             Fecha1.Focus()
             Exit Sub
