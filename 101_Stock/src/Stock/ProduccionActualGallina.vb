@@ -432,9 +432,9 @@ Partial Public Class ProduccionActualGallina
 
             Dim CodComprobante As Long
             CodComprobante = funcion.Validar_Tabla("CODCOMPROBANTE", "DEVOLUCIONCOMPRA", "CODDEVOLUCION", dtProduccionActual.Rows(j).Item("CodDevolucionCompra"), EmpCodigo)
-            Dim NumDevolucion As Long
+            Dim NumDevolucion As String
             NumDevolucion = funcion.Descripcion_Tabla("NUMDEVOLUCION", "DEVOLUCIONCOMPRA", "CODDEVOLUCION", dtProduccionActual.Rows(j).Item("CodDevolucionCompra"), EmpCodigo)
-            Dim codpaganza As Long = funcion.Maximo("CODPAGANZAS", "PAGANZAS WHERE CODCOMPROBANTE = " & CodComprobante & " AND NUMCOMPROBANTE = '" & NumDevolucion & "' ")
+            Dim codpaganza As Long = funcion.Maximo("CODPAGANZAS", "PAGANZAS WHERE CODCOMPROBANTE = " & CodComprobante & " AND NUMCOMPROBANTE = '" & ComillasSQL(NumDevolucion) & "' ")
             If codpaganza > 0 Then
                 MsgBox("La línea no puede ser eliminada por que tiene devoluciones asociadas a notas de crédito", MsgBoxStyle.Critical, "Producción actual de Gallos y gallinas")
                 Exit Sub
