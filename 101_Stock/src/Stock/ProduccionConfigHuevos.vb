@@ -83,10 +83,10 @@ Partial Public Class ProduccionConfigHuevos
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If (nodo.Attributes.GetNamedItem("key").Value = "MadreColor1") Then
+                If (nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1") Then
                     TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
                 End If
-                If (nodo.Attributes.GetNamedItem("key").Value = "MadreColor2") Then
+                If (nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2") Then
                     BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
                 End If
             End If
@@ -386,6 +386,8 @@ Partial Public Class ProduccionConfigHuevos
             Else
                 ' Answering No only drops the grid highlight. The line stays in the table.
                 dgDetalle.UnSelect(dgDetalle.CurrentRowIndex)
+                Linea = 0
+                estadoDetalle = 0
                 TextBox1.Focus()
             End If
             LimpiarDetalle()
