@@ -331,16 +331,17 @@ Partial Public Class ProduccionDesdeReceta
         ' Disabling the form stops a second click from starting another insert while one is in
         ' progress.
         Enabled = False
-
-        If objProduccion.InsertarProduccion(Me.Fecha1.FechaCadena, Me.TextBox1.Tag, Me.Label5.Text, Me.TextBox2.Text, Me.Label6.Text, Me.TextBox3.Tag, CDec(Me.TxtMoneda1.Text), UsuCodigo, EmpCodigo) Then
+        Try
+        If objProduccion.InsertarProduccion(Me.Fecha1.FechaCadena, Me.TextBox1.Tag, Me.Label5.Text, Me.TextBox2.Tag, Me.Label6.Text, Me.TextBox3.Tag, CDec(Me.TxtMoneda1.Text), UsuCodigo, EmpCodigo) Then
             MsgBox("Proceso terminado", MsgBoxStyle.Information, "Producción")
         Else
             ' A False result is reported to the user as "no records to process".
             MsgBox("No existen registros para continuar con el Proceso", MsgBoxStyle.Information, "Producción")
         End If
-
+        Finally
         Enabled = True
         Cursor = Cursors.Default
+        End Try
 
         ' The fields are not cleared, so running Procesar again submits the same values.
         Me.Fecha1.Focus()
