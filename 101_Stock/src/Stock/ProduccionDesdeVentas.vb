@@ -31,8 +31,8 @@ Partial Public Class ProduccionDesdeVentas
         ' Painting reads the pickers directly, not color1 and color2, so refreshing before they
         ' are updated is harmless.
         Me.Refresh()
-        ' This name is what _Closing saves and what Configuraciones later passes to
-        ' Color.FromName.
+        ' This name is what _Closing saves and what Configuraciones later turns back into a
+        ' colour with ColorDesdeNombre.
         color1 = TopLeftColor.Color.Name.ToString
         color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -45,7 +45,7 @@ Partial Public Class ProduccionDesdeVentas
         ' the paint.
         Try
             l_LinearGradientBrush = New System.Drawing.Drawing2D.LinearGradientBrush(Me.ClientRectangle, TopLeftColor.Color, _
-                                BottomRightColor.Color, System.Drawing.Drawing2D.LinearGradientMode.BackwardDiagonal)
+                                BottomRightColor.Color, System.Drawing.Drawing2D.LinearGradientMode.ForwardDiagonal)
 
             e.Graphics.FillRectangle(l_LinearGradientBrush, Me.ClientRectangle)
 
@@ -127,17 +127,28 @@ Partial Public Class ProduccionDesdeVentas
                 ' Keys are per form, e.g. "ProduccionDesdeVentasColor1"; every "add" element needs
                 ' a key attribute or this line throws.
                 If miElem.Attributes().GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    ' For a name that is not a known colour, FromName gives a colour with ARGB 0;
-                    ' with no matching key the designer default stays.
-                    Me.TopLeftColor.Color = System.Drawing.Color.FromName(miElem.Attributes().GetNamedItem("value").Value.ToString)
+                    ' A name that is not a known colour is read as the hexadecimal ARGB that
+                    ' Color.Name gives; with no matching key the designer default stays.
+                    Me.TopLeftColor.Color = ColorDesdeNombre(miElem.Attributes().GetNamedItem("value").Value.ToString)
                 End If
                 If miElem.Attributes().GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    Me.BottomRightColor.Color = System.Drawing.Color.FromName(miElem.Attributes().GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = ColorDesdeNombre(miElem.Attributes().GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
 
     End Sub
+
+    Private Function ColorDesdeNombre(ByVal nombre As String) As System.Drawing.Color
+        Dim c As System.Drawing.Color = System.Drawing.Color.FromName(nombre)
+        If Not c.IsKnownColor Then
+            Try
+                c = System.Drawing.Color.FromArgb(Convert.ToInt32(nombre, 16))
+            Catch
+            End Try
+        End If
+        Return c
+    End Function
 
 
     Private Sub _Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
