@@ -61,9 +61,11 @@ Partial Public Class ProduccionGraseriaConfig
                 End If
                 If itemNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
                     TopLeftColor.Color = Color.FromName(itemNode.Attributes.GetNamedItem("value").Value.ToString)
+                    Color1 = TopLeftColor.Color.Name.ToString
                 End If
                 If itemNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
                     BottomRightColor.Color = Color.FromName(itemNode.Attributes.GetNamedItem("value").Value.ToString)
+                    Color2 = BottomRightColor.Color.Name.ToString
                 End If
             End If
         Next
