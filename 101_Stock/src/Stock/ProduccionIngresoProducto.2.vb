@@ -72,7 +72,7 @@ Partial Public Class ProduccionIngresoProducto
             TextBox3.Focus()
         ElseIf Me.Textbox4.Text.Trim.Length = 0 Then
             Mensajes("Ingrese un Numero")
-            TextBox3.Focus()
+            Textbox4.Focus()
         ElseIf Me.Fecha2.FechaCadena.Trim.Length = 0 Then
             Mensajes("Ingrese una Fecha")
             Fecha2.Focus()
@@ -162,15 +162,18 @@ Partial Public Class ProduccionIngresoProducto
                     End While
 
                 Catch
+                    Principal.nomImpresora = ""
                 Finally
                     dr.Close()
                 End Try
             Catch
+                Principal.nomImpresora = ""
             End Try
-            ' When the lookup fails or finds no row, any earlier printer name is kept, so this
-            ' test only catches an empty name.
+            ' When the lookup finds no row, any earlier printer name is kept; a failed lookup
+            ' clears it. This test only catches an empty name.
             If Principal.nomImpresora = "" Then
                 Mensaje("No ha seleccionado una impresora")
+                objetomensaje.Dispose()
                 Exit Sub
             End If
             PrintReport(Principal.nomImpresora)
@@ -194,6 +197,8 @@ Partial Public Class ProduccionIngresoProducto
 
         ' One copy, uncollated; page range 0 to 0 prints every page.
         rd.PrintToPrinter(1, False, 0, 0)
+        rd.Close()
+        rd.Dispose()
     End Sub
 
     Private Sub impresiondirecta()
@@ -242,6 +247,8 @@ Partial Public Class ProduccionIngresoProducto
         Me.Fecha2.Text, Me.Label20.Text, "", Me.TextBox6.Text, Me.TxtMoneda7.TxtMonedaBase, Me.TxtMoneda8.TxtMonedaBase))
         RptInforme.PrintOptions.PrinterName = Principal.nomImpresora
         RptInforme.PrintToPrinter(1, False, 0, 0)
+        RptInforme.Close()
+        RptInforme.Dispose()
         ' The detail view is sorted back by line number after the report is built.
         detProduccion.DefaultView.Sort = "Lin"
     End Sub
