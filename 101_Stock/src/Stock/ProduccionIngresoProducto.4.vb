@@ -10,7 +10,22 @@ Partial Public Class ProduccionIngresoProducto
         If TxtMoneda7.Text = "" Then TxtMoneda7.Text = 0
         TxtMoneda7.Text = Funcion.Descripcion_Tabla("'') AS NADA, ISNULL(SUM(SALDO),0", "ORDENPRODUCCIONDETALLE", "CODPRODUCTO = " & Val(TextBox9.Tag) & " AND SALDO > 0 ----", "PEDRO GOMEZ", EmpCodigo)
         If TxtMoneda7.Text = "" Then TxtMoneda7.Text = 0
-        TxtMoneda7.Text = CDec(TxtMoneda7.Text) - CDec(TxtMoneda3.Text)
+        Dim Agregado As Decimal = 0
+        If EstadoDetalle = 0 Then
+            detProduccion.DefaultView.RowFilter = "CodProducto = " & Val(TextBox9.Tag) & " "
+            For i As Long = 0 To detProduccion.DefaultView.Count - 1
+                Agregado = Agregado + CDec(detProduccion.DefaultView(i).Item("Cantidad"))
+            Next
+            detProduccion.DefaultView.RowFilter = ""
+        End If
+        TxtMoneda7.Text = CDec(TxtMoneda7.Text) - Agregado - CDec(TxtMoneda3.Text)
+        If CDec(TxtMoneda7.Text) < 0 Then
+            Mensajes("Cantidad Ingreso no puede ser mayor que Cantidad Orden")
+            limpiarDetalle()
+
+            TextBox9.Focus()
+            Exit Sub
+        End If
 
         TxtMoneda7.TextoSQL(TxtMoneda7.Text)
 
@@ -167,7 +182,7 @@ Partial Public Class ProduccionIngresoProducto
             End If
             If Funcion.Validar_Tabla("CODORDENPRODUCCION", "ORDENPRODUCCIONDETALLE", "CODPRODUCTO = " & Val(TextBox9.Tag) & " AND SALDO > 0 ----", "PEDRO GOMEZ", EmpCodigo) = 0 Then
 
-                Mensajes("El Producto " & TextBox1.Text & " no tiene Orden Producción cargado...Verifique!!!")
+                Mensajes("El Producto " & Funcion.Descripcion_Tabla("DESPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo) & " no tiene Orden Producción cargado...Verifique!!!")
                 limpiarDetalle()
 
                 TextBox9.Focus()
