@@ -224,6 +224,9 @@ Inherits System.Windows.Forms.Form
         TextBox17.ReadOnly = False
         TextBox2.ReadOnly = False
         TextBox3.ReadOnly = False
+        TextBox6.ReadOnly = False
+        TxtMoneda1.ReadOnly = False
+        TxtMoneda2.ReadOnly = False
         limpiarDetalle()
     End Sub
     Public Sub LimpiarDatabinds()
@@ -503,7 +506,7 @@ Inherits System.Windows.Forms.Form
         If TxtMoneda3.Text = "" Then TxtMoneda3.Text = 0
         If CDbl(TxtMoneda3.Text) = 0 Then
             Mensajes("Especifique Cantidad de Ingreso")
-            txtFocus.Text = "nolimpia"
+            txtFocus.Text = "nolimpiar"
             TxtMoneda3.Focus()
             Return
         End If
