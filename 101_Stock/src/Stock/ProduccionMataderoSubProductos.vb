@@ -372,16 +372,18 @@ Partial Public Class ProduccionMataderoSubProductos
         dtDetalle.DefaultView.RowFilter = ""
 
         If cmdGrabar.Text = "&Grabar" Then
-            If sentProduccionMataderoSUB.Insertar(UsuCodigo, EmpCodigo, CLng(TextBox2.Tag), CLng(TextBox4.Tag), CLng(TextBox2.Text), Fecha1.FechaCadena, TxtMoneda1.TxtMonedaBase, 0, dtOrigenCosto, dtDetalle) Then
+            If sentProduccionMataderoSUB.Insertar(UsuCodigo, EmpCodigo, CLng(TextBox2.Tag), CLng(TextBox4.Tag), CLng(TextBox3.Text), Fecha1.FechaCadena, TxtMoneda1.TxtMonedaBase, 0, dtOrigenCosto, dtDetalle) Then
                 Mensaje("Registro grabado correctamente", Me.WinPopup1)
             Else
                 Mensaje("El registro no se ha grabado, vuelva a intentarlo", Me.WinPopup1)
+                Exit Sub
             End If
         Else
             If sentProduccionMataderoSUB.Modificar(Val(Me.Tag), UsuCodigo, EmpCodigo, CLng(TextBox2.Tag), CLng(TextBox4.Tag), CLng(TextBox3.Text), Fecha1.FechaCadena, TxtMoneda1.TxtMonedaBase, 0, dtOrigenCosto, dtDetalle) Then
                 Mensaje("Registro grabado correctamente", Me.WinPopup1)
             Else
                 Mensaje("El registro no se ha grabado, vuelva a intentarlo", Me.WinPopup1)
+                Exit Sub
             End If
         End If
 
@@ -591,7 +593,7 @@ Partial Public Class ProduccionMataderoSubProductos
             TxtMoneda1.TxtMonedaDecimales = CANDECIMALESIMPORTE
         End If
 
-        If funcion.Descripcion_Tabla("DECIMALES", "MONEDA", "CODMONEDA", CStr(TextBox6.Tag), EmpCodigo) = "0" Then
+        If funcion.Descripcion_Tabla("DECIMALES", "MONEDA", "CODMONEDA", CStr(TextBox4.Tag), EmpCodigo) = "0" Then
             candecimales = 0
         Else
             candecimales = CANDECIMALESIMPORTE
@@ -1429,6 +1431,7 @@ Partial Public Class ProduccionMataderoSubProductos
         Else
             cmdNuevo.Focus()
         End If
+        Origen.Dispose()
     End Sub
 
     Private Sub CargarProductos()
@@ -1479,6 +1482,7 @@ Partial Public Class ProduccionMataderoSubProductos
                 End If
             End If
         Catch ex As Exception
+            Mensaje(ex.Message, Me.WinPopup1)
         Finally
             MakeDataStyle()
             dgDetalle.DataSource = dtDetalle
