@@ -400,6 +400,7 @@ Partial Public Class ProductoReposicion
                     Mensaje("Registro no fue Eliminado")
                 End If
             End If
+            frm.Dispose()
         End If
 
 
