@@ -69,7 +69,7 @@ Partial Public Class ProductosVariacionPrecio
     Dim xmlNode As XmlNode
     ' Only "add" children of configuration/Usuario are read. The key equal to the form name holds
     ' the window state, where "1" means maximized and any other value means normal. The keys with
-    ' the Color1 and Color2 suffixes hold colour names for Color.FromName.
+    ' the Color1 and Color2 suffixes hold colour names, or ARGB hex values for custom colours.
     For Each xmlNode In xmlDoc("configuration")("Usuario")
       If xmlNode.Name = "add" Then
 
@@ -83,17 +83,26 @@ Partial Public Class ProductosVariacionPrecio
         End If
 
         If xmlNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-          Me.TopLeftColor.Color = Color.FromName(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
+          Me.TopLeftColor.Color = ColorDesdeNombre(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
         End If
 
         If xmlNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-          Me.BottomRightColor.Color = Color.FromName(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
+          Me.BottomRightColor.Color = ColorDesdeNombre(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
         End If
       End If
 
     Next
 
   End Sub
+
+  Private Function ColorDesdeNombre(ByVal nombre As String) As Color
+    Dim c As Color = Color.FromName(nombre)
+    Dim argb As Integer
+    If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
+      c = Color.FromArgb(argb)
+    End If
+    Return c
+  End Function
 
   Private Sub _Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles MyBase.Closing
     Dim MyAssembly As Reflection.Assembly
