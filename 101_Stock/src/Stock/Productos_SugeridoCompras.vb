@@ -140,12 +140,25 @@ Partial Public Class Productos_SugeridoCompras
     End Sub
 
     Private Sub cmdBuscar_Click(sender As Object, e As EventArgs) Handles cmdBuscar.Click
+        If (CheckBox1.Checked Or CheckBox2.Checked Or CheckBox3.Checked) AndAlso Convert.ToString(TextBox1.Tag).Trim = "" Then
+            Principal.Mensaje("Asigne un valor al Filtro", Nothing)
+            TextBox1.Focus()
+            Exit Sub
+        End If
         dtProducto.Rows.Clear()
         CargarDatos()
     End Sub
 
     Private Sub bwConsultar_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
-        ' A new DataView is bound after every run because DoWork swaps dtProducto for a new table.
+        If e.Error IsNot Nothing Then
+            lblCarga.Text = "ERROR EN LA CONSULTA"
+            lblCarga.ForeColor = Color.Red
+            cmdBuscar.Enabled = True
+            cmdAceptar.Enabled = True
+            Principal.Mensaje(e.Error.Message, Nothing)
+            Exit Sub
+        End If
+        ' A new DataView is bound after every successful run because DoWork swaps dtProducto for a new table.
         dgProdSugeridoCompras.DataSource = New DataView(dtProducto)
         lblCarga.Text = "CONSULTA FINALIZADA"
         lblCarga.ForeColor = Color.Green
@@ -174,7 +187,11 @@ Partial Public Class Productos_SugeridoCompras
 
         ' This replaces dtProducto with the table returned by the query, so the table built by
         ' MakeTable is not the one the grid shows. The grid is bound only in RunWorkerCompleted.
-        dtProducto = sentProductos.dTProductoCompraSugerido(Label1.Text, FECHA, Principal.SucCodigo, Condi, dato, condStock)
+        Dim vSucursal As Object = Principal.SucCodigo
+        If Convert.ToString(txtCodSucursal.Tag) <> "" AndAlso Convert.ToString(txtCodSucursal.Tag) <> "0" Then
+            vSucursal = txtCodSucursal.Tag
+        End If
+        dtProducto = sentProductos.dTProductoCompraSugerido(Label1.Text, FECHA, vSucursal, Condi, dato, condStock)
     End Sub
     Private Sub CheckBox2_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox2.CheckedChanged
         If CheckBox2.Checked Then
