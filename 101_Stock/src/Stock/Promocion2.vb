@@ -71,6 +71,13 @@ Partial Public Class Promocion2
         lbl_lineah.Text = ""
         lbl_rubrod.Text = ""
         lbl_rubroh.Text = ""
+        chk_normal.Checked = False
+        txt_linead.Enabled = True
+        txt_lineah.Enabled = True
+        txt_familiad.Enabled = True
+        txt_familiah.Enabled = True
+        txt_rubrod.Enabled = True
+        txt_rubroh.Enabled = True
     End Sub
     ''' <summary>
     ''' Browse mode. Grabar and Cancelar are off, and every other button is on. DeshabilitarBotones
@@ -231,9 +238,10 @@ Partial Public Class Promocion2
 
 
         ' Any value other than "0" counts as an existing promotion for the supplier key in
-        ' txt_prv.Tag. The save stops here before both the insert and the modify branch.
+        ' txt_prv.Tag. The save stops here before the insert, and before the modify branch unless
+        ' that promotion is the one being edited.
         codigo = sentFuncion.Descripcion_Tabla("ISNULL(CODPROMOCION,0)", "PROMOCION", "CODPROVEEDOR", txt_prv.Tag, EmpCodigo)
-        If codigo <> "0" Then
+        If codigo <> "0" And Not (cmdGrabar.Text = "&Grabar Mod." And Val(codigo) = Val(txt_codprom.Text)) Then
             Mensaje("Ya esta registrado una promocion bajo este proveedor")
         Else
 
@@ -247,6 +255,7 @@ Partial Public Class Promocion2
                 txt_codprom.Text = SentPromocion.InsertarProm2(txt_prv.Tag, Fecha1.FechaCadena, Fecha2.FechaCadena, ISINACTIVO, txt_linead.Tag, txt_lineah.Tag, txt_familiad.Tag, txt_familiah.Tag, txt_rubrod.Tag, txt_rubroh.Tag, TxtMoneda2.TxtMonedaBase, UsuCodigo, EmpCodigo, impresion)
                 If txt_codprom.Text = 0 Then
                     Mensaje("Registro no Grabado")
+                    Exit Sub
                 Else
                     Mensaje("Registro Grabado")
                 End If
@@ -566,6 +575,7 @@ Partial Public Class Promocion2
             cmdGrabar.Text = "&Grabar"
         Else
             Limpiar()
+            CargarDatos = True
             VerificarDatos()
         End If
     End Sub
@@ -630,7 +640,7 @@ Partial Public Class Promocion2
     Private Sub cmdEliminar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEliminar.Click
         ' With no code loaded (0) there is nothing to delete. Only a Yes in the confirmation
         ' dialog goes on to EliminarProm.
-        If txt_codprom.Text = 0 Then Exit Sub
+        If Val(txt_codprom.Text) = 0 Then Exit Sub
         Dim msj As New frmMensaje
         msj.lblMensaje.Text = "¿Está seguro de eliminar este registro?"
         msj.ShowDialog()
