@@ -498,7 +498,7 @@ Partial Public Class Promociones
                     TextBox1.Focus()
                 Else
                     Label2.Text = sentFuncion.Descripcion_Tabla("DESSUBCATEGORIA", "SUBCATEGORIAPRODUCTO", "NUMSUBCATEGORIA", TextBox1.Text, CStr(EmpCodigo))
-                    Label16.Text = ""
+                    Label6.Text = ""
                     CargarGrilla()
                 End If
             End If
