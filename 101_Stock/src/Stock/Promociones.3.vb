@@ -378,21 +378,21 @@ Partial Public Class Promociones
         ' discount promotion, and either the amount or the percentage being nonzero is enough.
         If TextBox3.Text.Trim.Length > 0 Or TextBox8.Text.Trim.Length > 0 Then
             'verifico si ha ingresado la cantidad del producto en promocion
-            If TxtMoneda2.Text = 0 Or TxtMoneda2.Text = "" Then
+            If TxtMoneda2.Text = "" OrElse TxtMoneda2.Text = 0 Then
                 Mensaje("No se ha ingresado la cantidad en promoción del producto")
                 TxtMoneda2.Focus()
                 Exit Sub
             End If
 
             'verifico si ha ingresado la cantidad a bonificar del producto de referencia
-            If TxtMoneda3.Text = 0 Or TxtMoneda3.Text = "" Then
+            If TxtMoneda3.Text = "" OrElse TxtMoneda3.Text = 0 Then
                 Mensaje("No se ha ingresado la cantidad a bonificar del producto de referencia")
                 TxtMoneda3.Focus()
                 Exit Sub
             End If
 
             'verifico si ha ingresado la cantidad limite del producto de referencia
-            If TxtMoneda5.Text = 0 Or TxtMoneda5.Text = "" Then
+            If TxtMoneda5.Text = "" OrElse TxtMoneda5.Text = 0 Then
                 Mensaje("No se ha ingresado la cantidad LIMITE a bonificar del producto de referencia")
                 TxtMoneda5.Focus()
                 Exit Sub
@@ -463,6 +463,7 @@ Partial Public Class Promociones
             ' when nothing is selected.
             If TextBox1.Text = "" Then
                 Mensaje("No ha seleccionado una producto")
+                frmA.Dispose()
                 Exit Sub
             Else
                 ' TextBox11 is passed so the deletion uses the same product or subcategory mode
