@@ -70,7 +70,7 @@ Partial Public Class Promociones
         ' third and sixth characters. For example, with "12" shown, typing 3 appends "/" first and
         ' the box ends as "12/3". Backspace and a typed "/" skip this so the separator is not
         ' doubled.
-        If Not v = 8 And Not e.KeyChar = "/" And (TextBox6.Text.Trim.Length = 2 Or TextBox6.Text.Trim.Length = 5) Then
+        If Not v = 8 And Not v = 0 And Not v = Keys.Enter And Not e.KeyChar = "/" And (TextBox6.Text.Trim.Length = 2 Or TextBox6.Text.Trim.Length = 5) Then
             TextBox6.AppendText("/")
         End If
     End Sub
@@ -255,7 +255,7 @@ Partial Public Class Promociones
     Private Sub TxtMoneda2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtMoneda2.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox10.Focus()
+                TextBox12.Focus()
 
             Case Keys.Down
                 TextBox5.Focus()
