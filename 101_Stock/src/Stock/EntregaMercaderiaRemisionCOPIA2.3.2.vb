@@ -261,7 +261,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
 
         boolCol = New DataGridTextBoxColumn
         boolCol.MappingName = "DesSucursal"
-        boolCol.HeaderText = "Codigo"
+        boolCol.HeaderText = "Sucursal"
         boolCol.Width = 100
         dgTableStyle.GridColumnStyles.Add(boolCol)
 
@@ -273,13 +273,13 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
 
         boolCol = New DataGridTextBoxColumn
         boolCol.MappingName = "FechaEntrega"
-        boolCol.HeaderText = "Descripción"
+        boolCol.HeaderText = "Fecha"
         boolCol.Width = 98
         dgTableStyle.GridColumnStyles.Add(boolCol)
 
         boolCol = New DataGridTextBoxColumn
         boolCol.MappingName = "CantidadEntregada"
-        boolCol.HeaderText = "Cant.Venta"
+        boolCol.HeaderText = "Cant.Entregada"
         boolCol.Width = 110
         boolCol.Alignment = HorizontalAlignment.Right
         dgTableStyle.GridColumnStyles.Add(boolCol)
