@@ -297,7 +297,7 @@ Partial Public Class EntregaMercaderiaRemision
         myTextColumnLin = New DataGridTextBoxColumn()
 
         myTextColumnLin.MappingName = "DesSucursal"
-        myTextColumnLin.HeaderText = "Codigo"
+        myTextColumnLin.HeaderText = "Sucursal"
         myTextColumnLin.Width = 100
         myGridTableStyle_1.GridColumnStyles.Add(myTextColumnLin)
 
@@ -314,7 +314,7 @@ Partial Public Class EntregaMercaderiaRemision
         myTextColumnLin = New DataGridTextBoxColumn()
 
         myTextColumnLin.MappingName = "FechaEntrega"
-        myTextColumnLin.HeaderText = "Descripción"
+        myTextColumnLin.HeaderText = "Fecha"
         myTextColumnLin.Width = 98
 
         myGridTableStyle_1.GridColumnStyles.Add(myTextColumnLin)
@@ -322,7 +322,7 @@ Partial Public Class EntregaMercaderiaRemision
         myTextColumnLin = New DataGridTextBoxColumn()
 
         myTextColumnLin.MappingName = "CantidadEntregada"
-        myTextColumnLin.HeaderText = "Cant.Venta"
+        myTextColumnLin.HeaderText = "Cant.Entregada"
         myTextColumnLin.Width = 110
         myTextColumnLin.Alignment = HorizontalAlignment.Right
 
