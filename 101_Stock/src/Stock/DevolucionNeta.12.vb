@@ -602,7 +602,7 @@ Partial Public Class DevolucionNeta
 
         defaultTextBoxColumn = New DataGridTextBoxColumn
         defaultTextBoxColumn.MappingName = "DesSucursal"
-        defaultTextBoxColumn.HeaderText = "Codigo"
+        defaultTextBoxColumn.HeaderText = "Sucursal"
         defaultTextBoxColumn.Width = 100
         GridStyle.GridColumnStyles.Add(defaultTextBoxColumn)
 
@@ -614,13 +614,13 @@ Partial Public Class DevolucionNeta
 
         defaultTextBoxColumn = New DataGridTextBoxColumn
         defaultTextBoxColumn.MappingName = "FechaEntrega"
-        defaultTextBoxColumn.HeaderText = "Descripción"
+        defaultTextBoxColumn.HeaderText = "Fecha"
         defaultTextBoxColumn.Width = 98
         GridStyle.GridColumnStyles.Add(defaultTextBoxColumn)
 
         defaultTextBoxColumn = New DataGridTextBoxColumn
         defaultTextBoxColumn.MappingName = "CantidadEntregada"
-        defaultTextBoxColumn.HeaderText = "Cant.Venta"
+        defaultTextBoxColumn.HeaderText = "Cant.Entregada"
         defaultTextBoxColumn.Width = 110
         defaultTextBoxColumn.Alignment = HorizontalAlignment.Right
         GridStyle.GridColumnStyles.Add(defaultTextBoxColumn)
