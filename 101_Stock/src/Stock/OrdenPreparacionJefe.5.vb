@@ -477,7 +477,7 @@ Partial Public Class OrdenPreparacionJefe
             TextBox17.Focus()
             Exit Sub
         Else
-            Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "NUMSUCURSAL", TextBox17.Tag, EmpCodigo, True)
+            Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", TextBox17.Tag, EmpCodigo, True)
         End If
     End Sub
 
