@@ -400,7 +400,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 Mensaje("Codigo no existe...Verifique!!!")
                 TextBox17.Focus()
             Else
-                Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "NUMSUCURSAL", TextBox17.Tag, EmpCodigo, True)
+                Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", TextBox17.Tag, EmpCodigo, True)
             End If
         End If
     End Sub
