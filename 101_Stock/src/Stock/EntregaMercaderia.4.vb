@@ -289,7 +289,7 @@ Partial Public Class EntregaMercaderia
                 Mensaje("Codigo no existe...Verifique!!!")
                 TextBox17.Focus()
             Else
-                Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "NUMSUCURSAL", TextBox17.Tag, Principal.EmpCodigo, True)
+                Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", TextBox17.Tag, Principal.EmpCodigo, True)
             End If
         End If
     End Sub

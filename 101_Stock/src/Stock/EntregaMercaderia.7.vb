@@ -422,7 +422,7 @@ Partial Public Class EntregaMercaderia
                 Mensaje("Codigo no existe...Verifique!!!")
                 TextBox17.Focus()
             Else
-                Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "NUMSUCURSAL", TextBox17.Tag, EmpCodigo)
+                Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", TextBox17.Tag, EmpCodigo)
             End If
         End If
     End Sub
