@@ -21,7 +21,7 @@ Partial Public Class OrdenPreparacion
                 Mensaje("Codigo no existe...Verifique!!!")
                 TextBox17.Focus()
             Else
-                Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "NUMSUCURSAL", TextBox17.Tag, Principal.EmpCodigo, True)
+                Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", TextBox17.Tag, Principal.EmpCodigo, True)
             End If
 
         End If
