@@ -102,7 +102,7 @@ Partial Public Class DebitosClientes
             TextBox17.Focus()
             Exit Sub
         Else
-            Label9.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "NUMSUCURSAL", TextBox17.Tag, Principal.EmpCodigo, True)
+            Label9.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", TextBox17.Tag, Principal.EmpCodigo, True)
         End If
 
     End Sub
