@@ -857,7 +857,7 @@ Partial Public Class Ventas
 
             Else
                 'aqui mostramos la descripcion del item seleccionado
-                Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "NUMSUCURSAL", TextBox17.Tag, EmpCodigo)
+                Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", TextBox17.Tag, EmpCodigo)
 
 
             End If
