@@ -69,7 +69,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
         If TextBox35.Text.Length > 0 And retorno = 1 Then
             If TextBox35.Tag = 0 = False Then
                 Label57.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox35.Text, EmpCodigo)
-                If TextBox35.Text = "" Then
+                If Label57.Text = "" Then
                     Mensaje("Este comprobante no tiene un rango de numero asignado")
                     TextBox35.Tag = 0
                     TextBox35.Text = ""
