@@ -488,7 +488,7 @@ Partial Public Class OrdenPreparacionJefe
             If Not TextBox35.Tag = 0 Then
                 'Debe acceder al tipo comprobante con NUMTIPOCOMRPO que es su comprobante para  poder realizar la Cotizacion.
                 Label57.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox35.Text, EmpCodigo, True)
-                If TextBox35.Text = "" Then
+                If Label57.Text = "" Then
                     Mensaje("Este comprobante no tiene un rango de numero asignado")
                     TextBox35.Tag = 0
                     TextBox35.Text = ""
