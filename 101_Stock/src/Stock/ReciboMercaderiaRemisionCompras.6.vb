@@ -308,7 +308,7 @@ Partial Public Class ReciboMercaderiaRemisionCompras
         If TextBox35.Text.Length > 0 Then
             If Not TextBox35.Tag = 0 Then
                 Label57.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox35.Text, Principal.EmpCodigo)
-                If TextBox35.Text = "" Then
+                If Label57.Text = "" Then
                     Mensaje("Este comprobante no tiene un rango de numero asignado")
                     TextBox35.Tag = 0
                     TextBox35.Text = ""
