@@ -1447,11 +1447,10 @@ Partial Public Class controlcomisiones
     End Sub
 
     ''' <summary>
-    ''' Accepts 0 through 12, so "13" is rejected. Val returns 0 for empty or non-numeric text, so
-    ''' those inputs also pass.
+    ''' Accepts 1 through 12, so "0" and "13" are rejected. An empty box passes.
     ''' </summary>
     Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
-        If Val(TextBox1.Text) > 12 Or Val(TextBox1.Text) < 0 Then
+        If Val(TextBox1.Text) > 12 Or (TextBox1.Text <> "" And Val(TextBox1.Text) < 1) Then
             Mensajes("Debe ser un mes válido !!!")
             TextBox1.Focus()
         End If
