@@ -317,6 +317,7 @@ Partial Public Class PlanillaAdelantosExcel
         Dim FrmImportar As New PlanillaAdelantos ''Cargar el formulario del grid
         FrmImportar.ShowDialog()
         dtExtractoCuenta = FrmImportar.dtExtractoCuenta ''Paso el datatable de un form a otro
+        FrmImportar.Dispose()
         Dim i As Integer
         For i = 0 To dtExtractoCuenta.Rows.Count - 1 ''Recorre ala grilla fila por fila
             Dim nrofila As Integer
