@@ -356,6 +356,7 @@ Partial Public Class controlcomisiones
         Dim frm As New PlanillaOrdenTrabajo
         frm.ShowDialog()
         dtExtracto = frm.dtExtractoCuenta
+        frm.Dispose()
         For i = 0 To dtExtracto.Rows.Count - 1
             Dim lin As Integer = dtDetalle.Rows.Count + 1
             Dim newRow2 As DataRow = dtDetalle.NewRow()
