@@ -143,6 +143,7 @@ Partial Public Class PresupuestoVentaDolarNeto
     Public Sub agregarDetalle()
         If TextBox9.Text = "" Then
             Mensaje("El codigo ingresado no existe")
+            txtFocus.Text = "nolimpia"
             TextBox9.Focus()
             Exit Sub
         End If
@@ -175,6 +176,7 @@ Partial Public Class PresupuestoVentaDolarNeto
         ' Any positive exempt amount rejects the whole line.
         If CDbl(TxtMoneda5.Text) > 0 Then
             Mensaje("No está permitido ingresar valores exentos de IVA...!!!")
+            txtFocus.Text = "nolimpia"
             TextBox9.Focus()
             Exit Sub
         End If
@@ -204,7 +206,7 @@ Partial Public Class PresupuestoVentaDolarNeto
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
-            TextBox9.Focus()
+            If txtFocus.Text <> "nolimpia" Then TextBox9.Focus()
         End If
 
         If txtFocus.Text = "agregarNuevoDetalle()" Then

@@ -315,6 +315,7 @@ Partial Public Class PresupuestoVentaDolarTigre
     Public Sub agregarDetalle()
         If TextBox9.Text = "" Then
             Mensaje("El codigo ingresado no existe")
+            txtFocus.Text = "nolimpia"
             TextBox9.Focus()
         Else
             If TxtMoneda3.Text = "" Then TxtMoneda3.Text = CStr(0)
@@ -329,6 +330,7 @@ Partial Public Class PresupuestoVentaDolarTigre
                 TxtMoneda4.Focus()
             ElseIf CDbl(TxtMoneda5.Text) > 0 Then
                 Mensaje("No está permitido ingresar valores exentos de IVA...!!!")
+                txtFocus.Text = "nolimpia"
                 TextBox9.Focus()
             Else
                 MakeDataSet()
@@ -361,7 +363,7 @@ Partial Public Class PresupuestoVentaDolarTigre
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
-            TextBox9.Focus()
+            If txtFocus.Text <> "nolimpia" Then TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
