@@ -291,6 +291,7 @@ Partial Public Class PresupuestoVentaDolar
             If PrecioUnitario < precioventalista Then
                 Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                 TxtMoneda4.Text = precioventalista
+                PrecioUnitario = precioventalista
                 TxtMoneda4.Focus()
             End If
         End If

@@ -260,6 +260,7 @@ Partial Public Class PresupuestoVentaDolarNeto
                                 If d < precioventalista Then
                                     Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                                     TxtMoneda4.TextoSQL(precioventalista)
+                                    d = precioventalista
                                     TxtMoneda4.Focus()
                                 End If
                             End If
@@ -317,6 +318,7 @@ Partial Public Class PresupuestoVentaDolarNeto
                     If d < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         Me.TxtMoneda4.Text = precioventalista
+                        d = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
