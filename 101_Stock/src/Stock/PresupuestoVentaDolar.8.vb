@@ -234,7 +234,7 @@ Partial Public Class PresupuestoVentaDolar
         Dim cantidad As String = TxtMoneda1.Text
         cantidad = cantidad.Replace(".", "")
         cantidad = cantidad.Replace(",", ".")
-        If cantidad = "0" Then cantidad = "1"
+        If Val(cantidad) = 0 Then cantidad = "1"
 
         Dim porc As String
 
