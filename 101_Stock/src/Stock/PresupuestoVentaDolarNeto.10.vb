@@ -288,11 +288,11 @@ Partial Public Class PresupuestoVentaDolarNeto
         mens.lblMensaje.Text = "Desea imprimir este Presupuesto en formato"
         mens.cmdSi.Text = "Sin Membrete"
         mens.cmdNo.Text = "Con Membrete"
-        mens.ShowDialog()
         implx = ""
         mens.lblMensaje.Focus()
         mens.ActiveControl = mens.lblMensaje
         mens.lblMensaje.Select()
+        mens.ShowDialog()
         ' "Yes" is the button labelled "Sin Membrete", so implx = "SI" means printing without the
         ' letterhead.
         If mens.DialogResult = Windows.Forms.DialogResult.Yes Then
