@@ -114,7 +114,7 @@ Partial Public Class PresupuestoVentaDolar
             If TextBox2.Text = "9999" Then
                 TextBox2.ReadOnly = False
             Else
-                TextBox2.ReadOnly = False
+                TextBox2.ReadOnly = True
             End If
             DeshabilitarBotones()
             cmdGrabar.Text = "&GrabarMod."
