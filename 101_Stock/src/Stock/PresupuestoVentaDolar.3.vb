@@ -131,7 +131,7 @@ Partial Public Class PresupuestoVentaDolar
     Private Sub Anular()
         ' There is nothing to void until a saved quote is loaded.
         If Not TextBox1.Text.Length > 0 Then Exit Sub
-        Dim CodVenta As Long = CLng(TextBox1.Text)
+        Dim CodVenta As Long = sentFuncion.Maximo("CODVENTAS", "PRESUPUESTOVENTAS WHERE CODPRESUPUESTO = " & CLng(TextBox1.Text) & " ")
         If Not sentFuncion.Maximo("CODVENTA", "FACTURAAFECTADA WHERE CODVENTA = " & CodVenta & " ") > 0 Then
             Dim MensajeAnular As New frmMensaje
             MensajeAnular.lblMensaje.Text = "Desea anular el Comprobante"

@@ -149,7 +149,7 @@ Partial Public Class PresupuestoVentaDolarTigre
         Dim vcodventa As Long
         If Me.TextBox1.Text.Length > 0 Then
             ' Runs only with a non-empty code, and CLng throws if that code is not numeric.
-            vcodventa = CLng(Me.TextBox1.Text)
+            vcodventa = Me.sentFuncion.Maximo("CODVENTAS", "PRESUPUESTOVENTAS WHERE CODPRESUPUESTO = " & CLng(Me.TextBox1.Text) & " ")
             If Me.sentFuncion.Maximo("CODVENTA", "FACTURAAFECTADA WHERE CODVENTA = " & vcodventa & " ") > 0 Then
                 Mensaje("Esta venta no se puede anular porque ya tiene cobros aplicados")
             Else
