@@ -72,7 +72,7 @@ Partial Public Class PresupuestoVentaDolar
             TextBox3.Tag = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, Principal.EmpCodigo, True)
             Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, Principal.EmpCodigo, True)
         Else
-            Mensaje("No existe el tipo de comprobante " & TextBox3.Text & " previsto para este movimiento!!")
+            Mensaje("No existe el tipo de comprobante PRE previsto para este movimiento!!")
             TextBox3.Tag = 0
             TextBox3.Text = ""
             TextBox3.Focus()

@@ -88,7 +88,7 @@ Partial Public Class PresupuestoVentaDolarTigre
             Me.TextBox3.Tag = Me.sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", Me.TextBox3.Text, EmpCodigo, True)
             Me.Label20.Text = Me.sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", Me.TextBox3.Text, EmpCodigo, True)
         Else
-            Mensaje("No existe el tipo de comprobante " & Me.TextBox3.Text & " previsto para este movimiento!!")
+            Mensaje("No existe el tipo de comprobante PRE previsto para este movimiento!!")
             Me.TextBox3.Tag = 0
             Me.TextBox3.Text = ""
             Me.TextBox3.Focus()
