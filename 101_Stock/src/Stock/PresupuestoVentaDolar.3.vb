@@ -226,7 +226,7 @@ Partial Public Class PresupuestoVentaDolar
         End If
 
         ' A discount over 50 needs explicit confirmation before saving.
-        If Me.TxtMoneda17.Text > 50 Then
+        If Me.TxtMoneda17.Text <> "" AndAlso Me.TxtMoneda17.Text > 50 Then
             confirmardescuento()
             If sino = "NO" Or sino = "" Then TxtMoneda17.Focus() : Exit Sub
         End If

@@ -105,7 +105,7 @@ Partial Public Class PresupuestoVentaDolarNeto
             TextBox9.Focus()
             Exit Sub
 
-        ElseIf TxtMoneda17.Text > 50 Then
+        ElseIf TxtMoneda17.Text <> "" AndAlso TxtMoneda17.Text > 50 Then
             confirmardescuento()
             If sino = "NO" Then
                 TxtMoneda17.Focus()
