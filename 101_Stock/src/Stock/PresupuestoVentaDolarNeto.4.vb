@@ -107,7 +107,7 @@ Partial Public Class PresupuestoVentaDolarNeto
 
         ElseIf TxtMoneda17.Text <> "" AndAlso TxtMoneda17.Text > 50 Then
             confirmardescuento()
-            If sino = "NO" Then
+            If sino = "NO" Or sino = "" Then
                 TxtMoneda17.Focus()
                 Exit Sub
             End If

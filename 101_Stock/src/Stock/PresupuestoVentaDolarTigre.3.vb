@@ -213,12 +213,11 @@ Partial Public Class PresupuestoVentaDolarTigre
             Mensaje("No puede guardar este presupuesto sin antes actualizar el detalle")
             Me.TextBox9.Focus()
         Else
-            ' An empty discount skips the check. Only an answer of NO stops the save, in any
-            ' case because of Option Compare Text. Any other answer, including an empty one,
-            ' proceeds.
+            ' An empty discount skips the check. An answer of NO, in any case because of Option
+            ' Compare Text, or an empty one stops the save.
             If TxtMoneda17.Text <> "" AndAlso TxtMoneda17.Text > 50 Then
                 confirmardescuento()
-                If sino = "NO" Then
+                If sino = "NO" Or sino = "" Then
                     TxtMoneda17.Focus()
                     Exit Sub
                 End If
