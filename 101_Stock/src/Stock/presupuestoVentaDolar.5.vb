@@ -418,10 +418,12 @@ Partial Public Class PresupuestoVentaDolar
                             End If
                         End While
                     Catch
+                        If cmdGrabar.Text = "&Grabar" Then TextBox4.Text = ""
                     Finally
                         dr.Close()
                     End Try
                 Catch
+                    If cmdGrabar.Text = "&Grabar" Then TextBox4.Text = ""
                 End Try
                 If TextBox4.Text = "" Then
                     Mensaje("Este comprobante no tiene un rango de numero asignado")
