@@ -169,7 +169,7 @@ Partial Public Class PresupuestoVentaDolarTigre
 
                 If TextBox2.Text <> "" Then
 
-                    If TextBox2.Text = "9999" Then
+                    If TextBox2.Text.Trim = "9999" Then
                         TextBox2.Text = ""
                         TextBox2.Focus()
                         Call Mensaje("No puede presupuestar a este cliente")

@@ -253,7 +253,7 @@ Partial Public Class PresupuestoVentaDolar
                 TextBox2.Text = TextBox2.Text.ToUpper
                 Label19.Text = ""
                 If TextBox2.Text <> "" Then
-                    If TextBox2.Text = "9999" Then
+                    If TextBox2.Text.Trim = "9999" Then
                         TextBox2.Text = ""
                         TextBox2.Focus()
                         Mensaje("No puede presupuestar a este cliente")
