@@ -458,10 +458,11 @@ Partial Public Class PresupuestoVentaDolarNeto
                         porcosto = sentFuncion.Ajuste(porcosto, canDecimales)
                         If precionetociva < porcosto Then
                             Call mensajecosto()
-                            ' Declining leaves the loop at once, with no MakeTotales for this row.
+                            ' Declining recomputes the totals and leaves the loop at once.
                             If sino = "NO" Or sino = "" Then
                                 Me.TextBox10.Text = ""
                                 TxtMoneda4.Text = ""
+                                Call MakeTotales()
                                 TextBox9.Focus()
                                 Exit Sub
                             End If
