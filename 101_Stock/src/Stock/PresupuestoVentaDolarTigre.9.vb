@@ -48,10 +48,10 @@ Partial Public Class PresupuestoVentaDolarTigre
                         Node.Attributes.GetNamedItem("value").Value = "0"
                     End If
                 End If
-                If Node.Attributes.GetNamedItem("key").Value = "PresupuestoVentasColor1" Then
+                If Node.Attributes.GetNamedItem("key").Value = "PresupuestoVentaDolarColor1" Then
                     Node.Attributes.GetNamedItem("value").Value = Color1
                 End If
-                If Node.Attributes.GetNamedItem("key").Value = "PresupuestoVentasColor2" Then
+                If Node.Attributes.GetNamedItem("key").Value = "PresupuestoVentaDolarColor2" Then
                     Node.Attributes.GetNamedItem("value").Value = Color2
                 End If
             End If
