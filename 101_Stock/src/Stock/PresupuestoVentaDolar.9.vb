@@ -553,12 +553,12 @@ Partial Public Class PresupuestoVentaDolar
 
 
                 Dim cadena, cadena3 As String
-                ' The base is everything before the last dash and only the single character after
-                ' it is checked, e.g. "1234567-8" checks "8" against getDV("1234567"); with
-                ' nothing after the dash the check digit is not verified.
+                ' The base is everything before the last dash and all that follows it is checked,
+                ' e.g. "1234567-8" checks "8" against getDV("1234567"); with nothing after the
+                ' dash the check digit is not verified.
                 cadena = numero.Substring(0, numero.LastIndexOf("-"))
                 If numero.LastIndexOf("-") + 1 < Len(numero.Trim) Then
-                    cadena3 = numero.Substring(numero.LastIndexOf("-") + 1, 1)
+                    cadena3 = numero.Substring(numero.LastIndexOf("-") + 1)
                     Dim dv As String = sentFuncion.getDV(cadena)
                     If dv <> cadena3 Then
                         Mensaje("El digito verificador ingresado es incorrecto")
@@ -591,12 +591,12 @@ Partial Public Class PresupuestoVentaDolar
                         Exit Function
                     End If
                     ' A C.I. must be 5 to 20 characters and numeric.
-                    If varCedula.Length < 5 Then
+                    If varCedula.Trim.Length < 5 Then
                         Mensaje("La cantidad de digitos ingresados es inferior al limite")
                         TextBox2.Focus()
                         Exit Function
                     End If
-                    If IsNumeric(varCedula) = False Then
+                    If Not System.Text.RegularExpressions.Regex.IsMatch(varCedula.Trim, "\A[0-9]+\z") Then
                         Mensaje("Nº de C.I. no válido, solo debe ingresar números")
                         TextBox2.Focus()
                         Exit Function

@@ -191,9 +191,8 @@ Partial Public Class PresupuestoVentaDolarNeto
                 If str_obtenido.LastIndexOf("-") + 1 < Len(str_obtenido.Trim) Then
                     Dim dvs As String
                     Dim dv As String
-                    ' Only the first character after the last hyphen is compared with getDV. Any
-                    ' later characters are ignored here.
-                    dvs = str_obtenido.Substring(str_obtenido.LastIndexOf("-") + 1, 1)
+                    ' Everything after the last hyphen is compared with getDV.
+                    dvs = str_obtenido.Substring(str_obtenido.LastIndexOf("-") + 1)
                     dv = sentFuncion.getDV(rucsin)
                     If Not dv = dvs Then
                         Mensaje("El digito verificador ingresado es incorrecto")
@@ -230,12 +229,12 @@ Partial Public Class PresupuestoVentaDolarNeto
                         Exit Function
                     End If
                     ' A C.I. must be 5 to 20 characters and numeric before it is saved.
-                    If str_obtenidoCI.Length < 5 Then
+                    If str_obtenidoCI.Trim.Length < 5 Then
                         Mensaje("La cantidad de digitos ingresados es inferior al limite")
                         TextBox2.Focus()
                         Exit Function
                     End If
-                    If Not IsNumeric(str_obtenidoCI) Then
+                    If Not System.Text.RegularExpressions.Regex.IsMatch(str_obtenidoCI.Trim, "\A[0-9]+\z") Then
                         Mensaje("Nº de C.I. no válido, solo debe ingresar números")
                         TextBox2.Focus()
                         Exit Function
