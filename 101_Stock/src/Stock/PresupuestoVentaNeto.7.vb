@@ -28,7 +28,7 @@ Partial Public Class PresupuestoVentaNeto
                     ' This lookup leaves out TIPOPRECIO so any existing number for this voucher
                     ' type is found. The price type is checked separately below to pick the right
                     ' message.
-                    Dim pos As Long = sentFuncion.Validar_Tabla("codpresupuesto", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", TextBox4.Text, Principal.EmpCodigo & " AND CODCOMPROBANTE = " & CodComp & " ", True)
+                    Dim pos As Long = sentFuncion.Validar_Tabla("codpresupuesto", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", TextBox4.Text.Replace("'", "''"), Principal.EmpCodigo & " AND CODCOMPROBANTE = " & CodComp & " ", True)
 
                     Dim tipo As Integer = 0
                     tipo = sentFuncion.Descripcion_Tabla("TIPOVENTANETA", "PRESUPUESTOVENTAS", "codpresupuesto", pos, Principal.EmpCodigo, True)
@@ -47,7 +47,7 @@ Partial Public Class PresupuestoVentaNeto
                             If cmdGrabar.Text = "&Grabar" Then
 
                                 Dim testcompro As Long
-                                testcompro = sentFuncion.Validar_Tabla("TIPOPRECIO", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", TextBox4.Text, Principal.EmpCodigo & " AND CODCOMPROBANTE = " & CodComp & " AND TIPOPRECIO = " & tipoPrecio & " ", True)
+                                testcompro = sentFuncion.Validar_Tabla("TIPOPRECIO", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", TextBox4.Text.Replace("'", "''"), Principal.EmpCodigo & " AND CODCOMPROBANTE = " & CodComp & " AND TIPOPRECIO = " & tipoPrecio & " ", True)
                                 ' A result of 0 means the number exists under another TIPOPRECIO.
                                 ' Only the values 1 and 2 stop here; any other tipoPrecio goes on
                                 ' to load the quote.
@@ -107,7 +107,7 @@ Partial Public Class PresupuestoVentaNeto
                     TextBox4.Text = TextBox4.Text.ToUpper
                     ' In search mode TIPOPRECIO is part of the filter, so a number of the other
                     ' price type reads as not found.
-                    Dim pos As Long = sentFuncion.Validar_Tabla("codpresupuesto", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", TextBox4.Text, Principal.EmpCodigo & " AND CODCOMPROBANTE = " & CodComp & " AND TIPOPRECIO = " & tipoPrecio & " ", True)
+                    Dim pos As Long = sentFuncion.Validar_Tabla("codpresupuesto", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", TextBox4.Text.Replace("'", "''"), Principal.EmpCodigo & " AND CODCOMPROBANTE = " & CodComp & " AND TIPOPRECIO = " & tipoPrecio & " ", True)
                     TextBox1.Text = pos
                     If pos = 0 Then
 
@@ -140,7 +140,7 @@ Partial Public Class PresupuestoVentaNeto
         Dim nume As Long
         Dim CodComp2 As Long
         CodComp2 = TextBox3.Tag
-        nume = sentFuncion.Validar_Tabla("codpresupuesto", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", TextBox4.Text, Principal.EmpCodigo & " AND CODCOMPROBANTE = " & CodComp2 & " ", True)
+        nume = sentFuncion.Validar_Tabla("codpresupuesto", "PRESUPUESTOVENTAS", "NUMPRESUPUESTO", TextBox4.Text.Replace("'", "''"), Principal.EmpCodigo & " AND CODCOMPROBANTE = " & CodComp2 & " ", True)
         ' nume is a Long, so the string "0" is converted to a number before the comparison.
         If nume = "0" Then
             TextBox2.ReadOnly = False
