@@ -340,6 +340,7 @@ Partial Public Class PresupuestoVentaNeto
                                 If precio1 < precioventalista Then
                                     Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                                     TxtMoneda4.TextoSQL(precioventalista)
+                                    precio1 = precioventalista
                                     TxtMoneda4.Focus()
                                 End If
                             End If
@@ -414,6 +415,7 @@ Partial Public Class PresupuestoVentaNeto
                     If preciu < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.Text = precioventalista
+                        preciu = precioventalista
                         TxtMoneda4.Focus()
                     ElseIf preciu <> precioventalista Then
                         precioventalista = TxtMoneda4.Text
