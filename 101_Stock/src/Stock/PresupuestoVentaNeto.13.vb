@@ -188,12 +188,12 @@ Namespace stock
                 If preciobrutociva < CostoAjustado Then
                     mensajecosto()
                     ' sino is read after mensajecosto returns, and because of Option Compare Text
-                    ' a value of "no" also stops. Exiting here skips MakeTotales,
-                    ' MakeDataStyleConColor and the offer message, but this row keeps the values
-                    ' already written to it.
+                    ' a value of "no" also stops. A refused discount is set back to zero on every
+                    ' row before leaving.
                     If sino = "NO" Or sino = "" Then
                         TextBox10.Text = ""
                         TxtMoneda3.Text = ""
+                        If porcen > 0 Then TxtMoneda17.Text = 0 : RecalculoDescuento()
                         TextBox9.Focus()
                         Exit Sub
                     End If
