@@ -231,8 +231,9 @@ Partial Public Class PresupuestoVentaTigre
         If Me.TextBox1.Text.Length > 0 Then
             ' CLng throws if the box holds non-numeric text.
             Dim Imp As Long = CLng(Me.TextBox1.Text)
-            ' Any FACTURAAFECTADA row for this code means payments exist, and voiding is refused.
-            Dim maximo As Long = sentFuncion.Maximo("CODVENTA", "FACTURAAFECTADA WHERE CODVENTA = " & CStr(Imp) & " ")
+            ' Any FACTURAAFECTADA row for the sale this quote is applied to means payments exist,
+            ' and voiding is refused.
+            Dim maximo As Long = sentFuncion.Maximo("CODVENTA", "FACTURAAFECTADA WHERE CODVENTA = " & sentFuncion.Maximo("CODVENTAS", "PRESUPUESTOVENTAS WHERE CODPRESUPUESTO = " & CStr(Imp) & " ") & " ")
             If maximo > 0 Then
                 Mensaje("Esta venta no se puede anular porque ya tiene cobros aplicados")
             Else
