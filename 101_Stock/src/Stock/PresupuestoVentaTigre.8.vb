@@ -92,6 +92,7 @@ Partial Public Class PresupuestoVentaTigre
         ' Empty quantity is treated as 0 so the comparisons below have a number.
         If TxtMoneda3.Text = "" Then TxtMoneda3.Text = 0
         dr = sentPresupuestoVenta.Producto_Sucursal(Val(TextBox9.Tag), SucCodigo)
+        Try
         cantidad = TxtMoneda3.Text
         existenciatotal = SentVentas.ExistenciaTotalProducto(TextBox9.Tag, EmpCodigo)
         ' When the product has no row for this branch, the loop body never runs and no stock check
@@ -132,7 +133,9 @@ Partial Public Class PresupuestoVentaTigre
                 End If
             End If
         End While
-        dr.Close()
+        Finally
+            dr.Close()
+        End Try
     End Sub
     Private Sub ImprimirPresupuesto()
         Dim msg As New frmMensaje
