@@ -93,6 +93,8 @@ Partial Public Class ProcesadoraTarjeta
     ''' is never created, so that setting is not remembered.
     ''' </summary>
     Private Sub _Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        Color1 = Me.TopLeftColor.Color.Name.ToString
+        Color2 = Me.BottomRightColor.Color.Name.ToString
         Dim ensambladoActual As System.Reflection.Assembly
         Dim str_ubicacion As String
         ensambladoActual = System.Reflection.Assembly.GetExecutingAssembly()

@@ -101,6 +101,8 @@ Partial Public Class ProcesarLoteFactura
     ''' whole file is saved again on every close.
     ''' </summary>
     Private Sub _Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
         Dim customConfigDoc As New XmlDocument
         customConfigDoc.XmlResolver = Nothing
         Dim myAssembly As System.Reflection.Assembly

@@ -24,7 +24,7 @@ Partial Public Class ProcesarLoteNotaDebito
     ''' </summary>
     Private condicion As String
     ''' <summary>
-    ''' Colour names for the closing save. They are assigned only in ColorChanged.
+    ''' Colour names for the closing save, taken from the pickers in ColorChanged and at closing.
     ''' </summary>
     Dim Color1 As String
     Dim Color2 As String
@@ -125,6 +125,8 @@ Partial Public Class ProcesarLoteNotaDebito
     ''' created, so that setting is not saved.
     ''' </summary>
     Private Sub _Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
         ' Se captura el ensamblado del formulario o aplicación
         Dim appAssembly As Assembly = Assembly.GetExecutingAssembly()
 

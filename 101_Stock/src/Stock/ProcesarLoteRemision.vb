@@ -120,6 +120,8 @@ Partial Public Class ProcesarLoteRemision
     ''' the file is never saved. The whole document is written back on every close.
     ''' </summary>
     Private Sub _Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles MyBase.Closing
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
 
         Dim Ensamb As [Assembly] = [Assembly].GetExecutingAssembly()
         Dim Carpeta As String = Ensamb.Location
@@ -143,7 +145,6 @@ Partial Public Class ProcesarLoteRemision
                     End If
                 End If
                 If LosElementos.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    ' Color1 and Color2 hold whatever ColorChanged last captured.
                     LosElementos.Attributes.GetNamedItem("value").Value = Color1
                 End If
                 If LosElementos.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then

@@ -122,6 +122,8 @@ Partial Public Class ProcesoActualizacionCostosCambio
     ''' missing keys are never added.
     ''' </summary>
     Private Sub ProcesoActualizacionCostosCambio_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        Color1 = Me.TopLeftColor.Color.Name.ToString
+        Color2 = Me.BottomRightColor.Color.Name.ToString
 
         Dim assem As Assembly = Assembly.GetExecutingAssembly()
         Dim assemblyPath As String = assem.Location

@@ -105,6 +105,8 @@ Partial Public Class ProcesoActualizacionDeClientesInactivos
     ''' never adds new keys. The colour keys are the form Name followed by "Color1" or "Color2".
     ''' </summary>
     Private Sub ProcesoActualizacionLimiteCredito_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
         Dim ass As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
         Dim path As String = ass.Location
         Dim appDir As String = path

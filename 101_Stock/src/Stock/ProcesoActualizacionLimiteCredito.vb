@@ -96,6 +96,8 @@ Partial Public Class ProcesoActualizacionLimiteCredito
     ''' </summary>
     Private Sub ProcesoActualizacionLimiteCredito_Closing(ByVal sender As Object, _
                                              ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
         Dim ensambladoSentencias As System.Reflection.Assembly
         ensambladoSentencias = System.Reflection.Assembly.GetExecutingAssembly
         Dim rutaSentencias As String = ensambladoSentencias.Location

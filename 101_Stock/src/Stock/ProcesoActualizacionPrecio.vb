@@ -144,6 +144,8 @@ Partial Public Class ProcesoActualizacionPrecio
     ''' file are updated; none are added.
     ''' </summary>
     Private Sub ProcesoActualizacionPrecio_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
         Dim miExe As System.Reflection.Assembly
         miExe = System.Reflection.Assembly.GetExecutingAssembly()
 

@@ -98,6 +98,8 @@ Partial Public Class ProcesoActualizacionPrecioCambio
     ''' so the file must already contain them.
     ''' </summary>
     Private Sub ProcesoActualizacionPrecioCambio_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
         Dim assembly As System.Reflection.Assembly
         Dim config As String
         Dim path As String

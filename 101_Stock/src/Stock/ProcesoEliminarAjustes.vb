@@ -91,6 +91,8 @@ Partial Public Class ProcesoEliminarAjustes
     ''' ever added. The stored value is "1" for maximised and "0" otherwise.
     ''' </summary>
     Private Sub _Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles Me.Closing
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
 
         Dim Ensamblado As Assembly = Assembly.GetExecutingAssembly()
         Dim Ruta As String = Ensamblado.Location
