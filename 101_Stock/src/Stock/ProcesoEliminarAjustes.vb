@@ -76,10 +76,10 @@ Partial Public Class ProcesoEliminarAjustes
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If Nodo.Attributes.GetNamedItem("key").Value = "MadreColor1" Then
+                If Nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString() & "Color1" Then
                     Me.TopLeftColor.Color = Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString())
                 End If
-                If Nodo.Attributes.GetNamedItem("key").Value = "MadreColor2" Then
+                If Nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString() & "Color2" Then
                     Me.BottomRightColor.Color = Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString())
                 End If
             End If
