@@ -689,7 +689,7 @@ Partial Public Class ProcesoActualizacionCostosCambio
         Dim frm As New frmMensaje
         ' Val returns 0 for empty or non-numeric text, so this one check rejects a blank rate, a
         ' zero rate and a rate that is not a number.
-        If Val(TxtMoneda5.Text) = 0 Then
+        If Val(TxtMoneda5.Text.Replace(".", "").Replace(",", ".")) = 0 Then
             Mensaje("Error, Debe ingresar la cotización")
             TxtMoneda5.Focus()
         Else

@@ -646,7 +646,7 @@ Partial Public Class ProcesoActualizacionLimiteCredito
             Else
                 ' Val stops at the first character it cannot read, so text without leading digits
                 ' counts as 0 and is refused too.
-                If Val(TxtMoneda3.Text) = 0 Then
+                If Val(TxtMoneda3.Text.Replace(".", "").Replace(",", ".")) = 0 Then
                     Mensaje("Error, El valor de este campo no puede ser 0")
                     TxtMoneda3.Focus()
                     Exit Sub

@@ -670,7 +670,7 @@ Partial Public Class ProcesoActualizacionPrecioCambio
         Dim _frmMensaje As New frmMensaje
         ' Val gives 0 for blank or non-numeric text, so a missing rate and an unreadable one are
         ' both rejected here.
-        If Val(TxtMoneda5.Text) = 0 Then
+        If Val(TxtMoneda5.Text.Replace(".", "").Replace(",", ".")) = 0 Then
             Mensaje("Error, Debe ingresar la cotización")
             TxtMoneda5.Focus()
             Exit Sub
