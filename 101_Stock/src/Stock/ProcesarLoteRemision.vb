@@ -239,8 +239,12 @@ Partial Public Class ProcesarLoteRemision
 
         ' The task is started and never awaited, so this method returns at once and no result or
         ' exception from the sending comes back to this form. txtComprobante.Tag carries the
-        ' voucher key set by validation or lookup, not the typed number.
-        Dim taskA As New Task(Sub() NotaRemisionDE.ProcesarNotaRemisionElectronicaAsincrono(dt, txtSucursal.Text.Trim(), txtComprobante.Tag, chk_ConFactura.Checked, False, ""))
+        ' voucher key set by validation or lookup, not the typed number. The boxes are read here,
+        ' on the form's thread, before the task is created.
+        Dim sucursal As String = txtSucursal.Text.Trim()
+        Dim codComprobante As Object = txtComprobante.Tag
+        Dim conFactura As Boolean = chk_ConFactura.Checked
+        Dim taskA As New Task(Sub() NotaRemisionDE.ProcesarNotaRemisionElectronicaAsincrono(dt, sucursal, codComprobante, conFactura, False, ""))
         taskA.Start()
 
         Return
