@@ -575,9 +575,9 @@ Partial Public Class ProcesarLoteRemision
                 ' txtComprobante.Tag is inserted unquoted into the filter, so the voucher type
                 ' must be validated before this lookup is used. The checkbox switches the search
                 ' from sales numbers to delivery-note numbers.
-                Buscar_Tabla("VENTAS V JOIN VENTASENTREGA VE ON VE.CODVENTA = V.CODVENTA", "MAX(NUMREMISION)", "MAX(V.CODVENTA)", "MAX(FECHAENTREGA)", "REMISION", " VE.CODCOMPROBANTE = " & txtComprobante.Tag & " AND V.CODEMPRESA = ", "NUMREMISION")
+                Buscar_Tabla("VENTAS V JOIN VENTASENTREGA VE ON VE.CODVENTA = V.CODVENTA", "MAX(NUMREMISION)", "MAX(V.CODVENTA)", "MAX(FECHAENTREGA)", "REMISION", " VE.CODCOMPROBANTE = " & If(txtComprobante.Tag, 0) & " AND V.CODEMPRESA = ", "NUMREMISION")
             Else
-                Buscar_Tabla("VENTAS", "NUMVENTA", "CODVENTA", "FECHAVENTA", "FACTURA", " CODCOMPROBANTE = " & txtComprobante.Tag & " AND CODEMPRESA = ")
+                Buscar_Tabla("VENTAS", "NUMVENTA", "CODVENTA", "FECHAVENTA", "FACTURA", " CODCOMPROBANTE = " & If(txtComprobante.Tag, 0) & " AND CODEMPRESA = ")
             End If
             If Campo_clave_tablas <> 0 Then
                 txtDesdeFac.Tag = Campo_clave_tablas
@@ -606,9 +606,9 @@ Partial Public Class ProcesarLoteRemision
 
         If TeclaAscii = 42 Then
             If chk_ConFactura.Checked Then
-                Buscar_Tabla("VENTAS V JOIN VENTASENTREGA VE ON VE.CODVENTA = V.CODVENTA", "MAX(NUMREMISION)", "MAX(V.CODVENTA)", "MAX(FECHAENTREGA)", "REMISION", " VE.CODCOMPROBANTE = " & txtComprobante.Tag & " AND V.CODEMPRESA = ", "NUMREMISION")
+                Buscar_Tabla("VENTAS V JOIN VENTASENTREGA VE ON VE.CODVENTA = V.CODVENTA", "MAX(NUMREMISION)", "MAX(V.CODVENTA)", "MAX(FECHAENTREGA)", "REMISION", " VE.CODCOMPROBANTE = " & If(txtComprobante.Tag, 0) & " AND V.CODEMPRESA = ", "NUMREMISION")
             Else
-                Buscar_Tabla("VENTAS", "NUMVENTA", "CODVENTA", "FECHAVENTA", "FACTURA", " CODCOMPROBANTE = " & txtComprobante.Tag & " AND CODEMPRESA = ")
+                Buscar_Tabla("VENTAS", "NUMVENTA", "CODVENTA", "FECHAVENTA", "FACTURA", " CODCOMPROBANTE = " & If(txtComprobante.Tag, 0) & " AND CODEMPRESA = ")
             End If
             If Campo_clave_tablas <> 0 Then
                 txtHastaFac.Tag = Campo_clave_tablas
