@@ -130,4 +130,19 @@ Public Class InicioTests
         Assert.Equal("7001", funcion.Descripcion_Tabla("CODIGOBARRA", "PRODUCTOS", "DESPRODUCTO", "O''HIGGINS' --", 1))
     End Sub
 
+    <Fact>
+    Public Sub LosParametrosContables_SinCuentas_CarganLosImpuestos()
+        Ejecutar("UPDATE CONPARAMETRO SET CUENTATEMPORAL2 = '2.1.01', IVA_VENTAS = '1', IVA_COMPRAS = '1' WHERE CODEMPRESA = 1") ' the other accounts are not set up
+        Try
+            Principal.EmpCodigo = 1
+            Principal.ParametrosContables()
+            Assert.Equal("", Principal.CUENTAMERCADERIA)
+            Assert.Equal("2.1.01", Principal.CUENTAPROVEEDOR)
+            Assert.Equal(1, Principal.IVA_VENTAS)
+            Assert.Equal(1, Principal.IVA_COMPRAS)
+        Finally
+            Ejecutar("UPDATE CONPARAMETRO SET CUENTATEMPORAL2 = NULL, IVA_VENTAS = '0', IVA_COMPRAS = '0' WHERE CODEMPRESA = 1")
+        End Try
+    End Sub
+
 End Class

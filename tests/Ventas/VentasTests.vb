@@ -74,6 +74,24 @@ Public Class VentasTests
         Assert.Equal(1000D, CDec(Valor("SELECT LIMCREDITO FROM CLIENTES WHERE CODCLIENTE = 72")))
     End Sub
 
+    <Fact>
+    Public Sub ActualizarLimiteDeCredito_DesdeCliente_DejaLosClientesAnteriores()
+        Valor("IF NOT EXISTS (SELECT 1 FROM MONEDA) INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, PRIORIDAD) VALUES (1, 1, '1', 'GUARANIES', 1)")
+        Valor("INSERT INTO VENDEDOR (CODVENDEDOR, CODEMPRESA, NUMVENDEDOR) VALUES (81, 1, '81')")
+        Valor("INSERT INTO CLIENTES (CODCLIENTE, CODEMPRESA, NUMCLIENTE, CODVENDEDOR, LIMCREDITO) VALUES (81, 1, '81', 81, 1000)")
+        Valor("INSERT INTO CLIENTES (CODCLIENTE, CODEMPRESA, NUMCLIENTE, CODVENDEDOR, LIMCREDITO) VALUES (82, 1, '82', 81, 1000)")
+        Using pantalla As New ProcesoActualizacionLimiteCredito
+            pantalla.Show()
+            pantalla.CheckBox3.Checked = False
+            pantalla.TextBox6.Text = "82" ' Desde Cliente, with no Hasta
+            pantalla.RadioButton1.Checked = True
+            pantalla.TxtMoneda1.TextoSQL("2500000")
+            Pulsar(pantalla.cmdProceso)
+        End Using
+        Assert.Equal(2500000D, CDec(Valor("SELECT LIMCREDITO FROM CLIENTES WHERE CODCLIENTE = 82")))
+        Assert.Equal(1000D, CDec(Valor("SELECT LIMCREDITO FROM CLIENTES WHERE CODCLIENTE = 81")))
+    End Sub
+
     ''' <summary>The company's currencies (1 GS, the default, and 2 US) with today's rates.</summary>
     Private Sub Monedas()
         Valor("IF NOT EXISTS (SELECT 1 FROM MONEDA WHERE CODMONEDA = 1) INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, PRIORIDAD) VALUES (1, 1, 'GS', 'GUARANIES', 1)")
