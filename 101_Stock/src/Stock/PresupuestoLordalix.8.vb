@@ -200,6 +200,7 @@ Partial Public Class PresupuestoLordalix
                 MakeTotales()
                 dgDetalle.TableStyles.Clear()
                 dgDetalle.DataSource = Nothing
+                TextBox6.ReadOnly = False
                 txtTipoLista.Enabled = True
                 txtFormaCobro.Enabled = True
                 TextBox2.Enabled = True
