@@ -16,7 +16,7 @@ Partial Public Class PresupuestoLordalix
         Me.Refresh()
 
         ' Color.Name is the form that Configuraciones turns back into a colour with
-        ' Color.FromName, and _Closing saves it.
+        ' Color.FromName; _Closing saves the same names, read from the pickers.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
 
@@ -126,10 +126,10 @@ Partial Public Class PresupuestoLordalix
         For Each nodoconfig In docconfig.Item("configuration").Item("Usuario")
             If nodoconfig.Name = "add" Then
                 If nodoconfig.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    nodoconfig.Attributes.GetNamedItem("value").Value = Color1
+                    nodoconfig.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
                 End If
                 If nodoconfig.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    nodoconfig.Attributes.GetNamedItem("value").Value = Color2
+                    nodoconfig.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
                 End If
             End If
         Next
