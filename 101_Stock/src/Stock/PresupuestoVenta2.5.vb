@@ -142,8 +142,8 @@ Partial Public Class PresupuestoVenta2
             Dim codigoVenta As Long = TextBox1.Text
 
 
-            ' Any FACTURAAFECTADA row for this code blocks voiding.
-            If (sentFuncion.Maximo("CODVENTA", "FACTURAAFECTADA WHERE CODVENTA = " & codigoVenta & " ") > 0) Then
+            ' Any FACTURAAFECTADA row for the sale this order is applied to blocks voiding.
+            If (sentFuncion.Maximo("CODVENTA", "FACTURAAFECTADA WHERE CODVENTA = " & sentFuncion.Maximo("CODVENTAS", "PRESUPUESTOVENTAS WHERE CODPRESUPUESTO = " & codigoVenta & " ") & " ") > 0) Then
 
                 Mensaje("Esta venta no se puede anular porque ya tiene cobros aplicados")
 
@@ -615,7 +615,7 @@ Partial Public Class PresupuestoVenta2
         CargarDetalle()
 
         ' Payment mode 1 checks RadioButton2. Any other mode checks RadioButton1.
-        If (TextBox13.Text = 1) Then
+        If Val(TextBox13.Text.Trim) = 1 Then
             RadioButton1.Checked = False
             RadioButton2.Checked = True
         Else

@@ -93,6 +93,7 @@ Partial Public Class PresupuestoVenta2
                 MonedaPredeterminadaDetalle()
 
                 nomImpresora = ""
+                If cmdGrabar.Text = "&Grabar" Then TextBox4.Text = ""
                 Dim errUltimo As String = ""
                 Try
                     dr = sentdetpc.Ultimo(TextBox3.Tag, Principal.IpMaquina3, Principal.EmpCodigo, Principal.SucCodigo)
@@ -270,6 +271,8 @@ Partial Public Class PresupuestoVenta2
     Private Sub MonedaCotizacion()
         Dim cotizacion = New DataSet
         Try
+            TxtMoneda1.Text = ""
+            TxtMoneda2.Text = ""
             cotizacion = sentFuncion.Moneda_Cotizacion(Principal.EmpCodigo, TextBox6.Tag, TextBox5.Text)
 
             ' PANTALLA DETALLE
