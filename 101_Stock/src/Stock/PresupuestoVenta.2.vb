@@ -433,7 +433,7 @@ Partial Public Class PresupuestoVenta
         CargarDetalle()
 
         ' MODALIDADPAGO 1 selects RadioButton2; any other value selects RadioButton1.
-        If Me.TextBox13.Text = 1 Then
+        If Val(Me.TextBox13.Text.Trim) = 1 Then
             Me.RadioButton1.Checked = False
             Me.RadioButton2.Checked = True
         Else
@@ -506,7 +506,7 @@ Partial Public Class PresupuestoVenta
         Me.TxtMoneda17.TextoSQL(Me.TxtMoneda17.Text)
         CargarDetalle()
 
-        If Me.TextBox13.Text = 1 Then
+        If Val(Me.TextBox13.Text.Trim) = 1 Then
             Me.RadioButton1.Checked = False
             Me.RadioButton2.Checked = True
         Else

@@ -194,6 +194,7 @@ Partial Public Class PresupuestoVenta
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             sumporc = txtPrecio.Text
                             i = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(y).Item("codtipocliente") = tipocliente And detPrecio.Rows(y).Item("codmoneda") = TextBox6.Tag Then
@@ -201,6 +202,7 @@ Partial Public Class PresupuestoVenta
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             sumporc = txtPrecio.Text
                             i = 5
+                            Exit For
                         End If
                     Case 3
                         ' Passes 3 and 4 match the customer type with the currency held in
@@ -214,6 +216,7 @@ Partial Public Class PresupuestoVenta
                             txtPrecio.Text = sentFuncion.Ajuste(precio * cotv / vent, canDecimales)
                             sumporc = txtPrecio.Text
                             i = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(y).Item("codtipocliente") = tipocliente And detPrecio.Rows(y).Item("codmoneda") = TextBox16.Tag Then
@@ -222,6 +225,7 @@ Partial Public Class PresupuestoVenta
                             txtPrecio.Text = sentFuncion.Ajuste(precio * cotv / vent, canDecimales)
                             sumporc = txtPrecio.Text
                             i = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(y).Item("codtipocliente") = tipocliente Then
@@ -512,12 +516,15 @@ Partial Public Class PresupuestoVenta
                     For indice = 0 To detPresupuestoVentas.Rows.Count - 1
                         codproducto = detPresupuestoVentas.Rows(indice).Item("codproducto")
                         estado = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codproducto, Principal.EmpCodigo)
-                        ' A product whose status is "OFE" blocks any positive discount. The loop
-                        ' stops at the first such line, and the message below is shown.
+                        ' A product whose status is "OFE" blocks any positive discount. The
+                        ' discount drops to zero and is reapplied from the first line, and the
+                        ' message below is shown.
                         If sentFuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", estado, Principal.EmpCodigo) = "OFE" Then
                             If porcen > 0 Then
                                 seguir = False
-                                Exit For
+                                porcen = 0
+                                indice = -1
+                                Continue For
                             End If
                         End If
                         cantidad = detPresupuestoVentas.Rows(indice).Item("cantidad")
