@@ -29,16 +29,25 @@ Partial Public Class Promociones
                     End If
                 End If
                 If s.Attributes.GetNamedItem("key").Value = "PROMOCIONESsColor1" Then
-                    ' Color.FromName returns a colour with all ARGB components zero when the name
-                    ' is not a known colour.
-                    Me.TopLeftColor.Color = System.Drawing.Color.FromName(s.Attributes.GetNamedItem("value").Value.ToString)
+                    ' A name that is not a known colour is read as the hexadecimal ARGB that
+                    ' Color.Name gives.
+                    Me.TopLeftColor.Color = ColorDesdeNombre(s.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If s.Attributes.GetNamedItem("key").Value = "PROMOCIONESsColor2" Then
-                    Me.BottomRightColor.Color = System.Drawing.Color.FromName(s.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = ColorDesdeNombre(s.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
+
+    Private Function ColorDesdeNombre(ByVal nombre As String) As System.Drawing.Color
+        Dim c As System.Drawing.Color = System.Drawing.Color.FromName(nombre)
+        Dim argb As Integer
+        If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
+            c = System.Drawing.Color.FromArgb(argb)
+        End If
+        Return c
+    End Function
 
     Private Sub AsignarEventos(ByVal elControl As Control)
         Dim miFuncion As New Funcion.Funcion
