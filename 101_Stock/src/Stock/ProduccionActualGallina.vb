@@ -100,9 +100,11 @@ Partial Public Class ProduccionActualGallina
             If node.Name = "add" Then
                 If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
                     TopLeftColor.Color = ColorDesdeNombre(node.Attributes.GetNamedItem("value").Value.ToString)
+                    Color1 = TopLeftColor.Color.Name.ToString
                 End If
                 If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
                     BottomRightColor.Color = ColorDesdeNombre(node.Attributes.GetNamedItem("value").Value.ToString)
+                    Color2 = BottomRightColor.Color.Name.ToString
                 End If
             End If
         Next

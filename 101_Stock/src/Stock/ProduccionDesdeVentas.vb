@@ -130,9 +130,11 @@ Partial Public Class ProduccionDesdeVentas
                     ' A name that is not a known colour is read as the hexadecimal ARGB that
                     ' Color.Name gives; with no matching key the designer default stays.
                     Me.TopLeftColor.Color = ColorDesdeNombre(miElem.Attributes().GetNamedItem("value").Value.ToString)
+                    color1 = Me.TopLeftColor.Color.Name.ToString
                 End If
                 If miElem.Attributes().GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
                     Me.BottomRightColor.Color = ColorDesdeNombre(miElem.Attributes().GetNamedItem("value").Value.ToString)
+                    color2 = Me.BottomRightColor.Color.Name.ToString
                 End If
             End If
         Next

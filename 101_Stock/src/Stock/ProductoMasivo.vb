@@ -89,10 +89,12 @@ Partial Public Class ProductoMasivo
 
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
                     Me.TopLeftColor.Color = ColorDesdeNombre(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Color1 = Me.TopLeftColor.Color.Name.ToString
                 End If
 
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
                     Me.BottomRightColor.Color = ColorDesdeNombre(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Color2 = Me.BottomRightColor.Color.Name.ToString
                 End If
 
 

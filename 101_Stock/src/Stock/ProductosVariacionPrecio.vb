@@ -84,10 +84,12 @@ Partial Public Class ProductosVariacionPrecio
 
         If xmlNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
           Me.TopLeftColor.Color = ColorDesdeNombre(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
+          Color1 = Me.TopLeftColor.Color.Name.ToString
         End If
 
         If xmlNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
           Me.BottomRightColor.Color = ColorDesdeNombre(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
+          Color2 = Me.BottomRightColor.Color.Name.ToString
         End If
       End If
 

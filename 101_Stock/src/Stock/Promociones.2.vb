@@ -32,9 +32,11 @@ Partial Public Class Promociones
                     ' A name that is not a known colour is read as the hexadecimal ARGB that
                     ' Color.Name gives.
                     Me.TopLeftColor.Color = ColorDesdeNombre(s.Attributes.GetNamedItem("value").Value.ToString)
+                    color1 = Me.TopLeftColor.Color.Name.ToString
                 End If
                 If s.Attributes.GetNamedItem("key").Value = "PROMOCIONESsColor2" Then
                     Me.BottomRightColor.Color = ColorDesdeNombre(s.Attributes.GetNamedItem("value").Value.ToString)
+                    color2 = Me.BottomRightColor.Color.Name.ToString
                 End If
             End If
         Next
