@@ -42,7 +42,7 @@ Partial Public Class ClienteDependiente
         ' A zero-sized client area, for example when minimized, makes the brush constructor throw.
         ' The Catch swallows it, and the Finally disposes the brush only if it was created.
         Try
-            LinearGradient = New System.Drawing.Drawing2D.LinearGradientBrush(Me.ClientRectangle, TopLeftColor.Color, BottomRightColor.Color, System.Drawing.Drawing2D.LinearGradientMode.BackwardDiagonal)
+            LinearGradient = New System.Drawing.Drawing2D.LinearGradientBrush(Me.ClientRectangle, TopLeftColor.Color, BottomRightColor.Color, System.Drawing.Drawing2D.LinearGradientMode.ForwardDiagonal)
             e.Graphics.FillRectangle(LinearGradient, Me.ClientRectangle)
         Catch
         Finally

@@ -31,7 +31,7 @@ Partial Public Class TotalVentaValorizado
             ' LinearGradientBrush throws on a zero-width or zero-height rectangle, for example
             ' when the form is minimized. The empty Catch skips painting then, and b stays
             ' Nothing, so the Finally does not dispose it.
-            b = New System.Drawing.Drawing2D.LinearGradientBrush(Me.ClientRectangle, TopLeftColor.Color, BottomRightColor.Color, System.Drawing.Drawing2D.LinearGradientMode.BackwardDiagonal)
+            b = New System.Drawing.Drawing2D.LinearGradientBrush(Me.ClientRectangle, TopLeftColor.Color, BottomRightColor.Color, System.Drawing.Drawing2D.LinearGradientMode.ForwardDiagonal)
             e.Graphics.FillRectangle(b, Me.ClientRectangle)
         Catch
         Finally
