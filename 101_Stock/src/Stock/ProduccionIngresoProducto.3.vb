@@ -181,6 +181,8 @@ Partial Public Class ProduccionIngresoProducto
                 End If
             Else
                 dgDetalle.UnSelect(dgDetalle.CurrentRowIndex)
+                Linea = 0
+                EstadoDetalle = 0
                 TextBox9.Focus()
             End If
 

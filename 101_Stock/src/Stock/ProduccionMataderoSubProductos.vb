@@ -1214,6 +1214,8 @@ Partial Public Class ProduccionMataderoSubProductos
                 MakeTotales()
             Else
                 dgDetalle.UnSelect(dgDetalle.CurrentRowIndex)
+                Me.Linea = 0
+                estadoDetalle = 0
                 TextBox5.Focus()
             End If
             limpiarDetalle()
