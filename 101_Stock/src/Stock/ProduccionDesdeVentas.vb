@@ -363,14 +363,17 @@ Partial Public Class ProduccionDesdeVentas
             Me.Enabled = False
             ' The branch goes as its Tag key plus Label5's description; products go as typed. A
             ' False result is reported as no records to process.
+            Try
             If accesoProduccion.InsertarProduccion(Fecha1.FechaCadena, Fecha2.FechaCadena, TextBox1.Tag, Label5.Text, _
                 TextBox2.Text, TextBox3.Text, UsuCodigo, EmpCodigo) Then
                 MsgBox("Proceso terminado", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Producción")
             Else
                 MsgBox("No existen registros para continuar con el Proceso", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Producción")
             End If
+            Finally
             Me.Enabled = True
             Cursor = Cursors.Default
+            End Try
             Fecha1.Focus()
         End If
     End Sub
