@@ -654,6 +654,7 @@ Partial Public Class Promocion2
                 Mensaje("Registro no fue Eliminado")
             End If
         End If
+        msj.Dispose()
         cmdNuevo.Focus()
     End Sub
 

@@ -354,6 +354,7 @@ Partial Public Class Promociones
                 Mensaje("Registro no fue Eliminado")
             End If
         End If
+        frmConfirmar.Dispose()
     End Sub
 
     ''' <summary>
