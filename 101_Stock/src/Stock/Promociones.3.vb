@@ -398,7 +398,7 @@ Partial Public Class Promociones
                 Exit Sub
             End If
         Else
-            If TxtMoneda1.Text = 0 And TxtMoneda4.Text = 0 Then
+            If (TxtMoneda1.Text = "" OrElse TxtMoneda1.Text = 0) And (TxtMoneda4.Text = "" OrElse TxtMoneda4.Text = 0) Then
                 Mensaje("No se ha ingresado valores de descuentos")
                 TxtMoneda1.Focus()
                 Exit Sub
