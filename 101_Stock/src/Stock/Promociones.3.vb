@@ -233,7 +233,7 @@ Partial Public Class Promociones
         If AsciiKey = 0 Then e.Handled = True
         ' KeyPress fires before the key's character is inserted. A slash is appended when the text
         ' already has 2 or 5 characters, so typing "12" then "0" produces "12/0".
-        If AsciiKey <> 8 And e.KeyChar <> "/" And (TextBox2.Text.Trim.Length = 2 Or TextBox2.Text.Trim.Length = 5) Then TextBox2.AppendText("/")
+        If AsciiKey <> 8 And AsciiKey <> 0 And AsciiKey <> 13 And e.KeyChar <> "/" And (TextBox2.Text.Trim.Length = 2 Or TextBox2.Text.Trim.Length = 5) Then TextBox2.AppendText("/")
     End Sub
 
     Private Sub TextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
