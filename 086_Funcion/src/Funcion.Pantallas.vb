@@ -282,7 +282,7 @@ Partial Public Class Funcion
         Return AColor(color).B
     End Function
 
-    Private Shared Function AColor(ByVal nombre As String) As Color
+    Public Shared Function AColor(ByVal nombre As String) As Color
         nombre = If(nombre, "").Trim
         Dim argb As Integer
         If nombre.Length = 8 AndAlso Integer.TryParse(nombre, Globalization.NumberStyles.HexNumber, Nothing, argb) Then Return Color.FromArgb(argb)

@@ -84,25 +84,16 @@ Partial Public Class ProduccionConfigHuevos
                     End If
                 End If
                 If (nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1") Then
-                    TopLeftColor.Color = ColorDesdeNombre(nodo.Attributes.GetNamedItem("value").Value.ToString())
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString())
                     Color1 = TopLeftColor.Color.Name.ToString
                 End If
                 If (nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2") Then
-                    BottomRightColor.Color = ColorDesdeNombre(nodo.Attributes.GetNamedItem("value").Value.ToString())
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString())
                     Color2 = BottomRightColor.Color.Name.ToString
                 End If
             End If
         Next
     End Sub
-
-    Private Function ColorDesdeNombre(ByVal nombre As String) As System.Drawing.Color
-        Dim c As System.Drawing.Color = System.Drawing.Color.FromName(nombre)
-        Dim argb As Integer
-        If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
-            c = System.Drawing.Color.FromArgb(argb)
-        End If
-        Return c
-    End Function
 
     Private Sub _Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         'Declaramos las Variables

@@ -31,25 +31,16 @@ Partial Public Class Promociones
                 If s.Attributes.GetNamedItem("key").Value = "PROMOCIONESsColor1" Then
                     ' A name that is not a known colour is read as the hexadecimal ARGB that
                     ' Color.Name gives.
-                    Me.TopLeftColor.Color = ColorDesdeNombre(s.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(s.Attributes.GetNamedItem("value").Value.ToString)
                     color1 = Me.TopLeftColor.Color.Name.ToString
                 End If
                 If s.Attributes.GetNamedItem("key").Value = "PROMOCIONESsColor2" Then
-                    Me.BottomRightColor.Color = ColorDesdeNombre(s.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(s.Attributes.GetNamedItem("value").Value.ToString)
                     color2 = Me.BottomRightColor.Color.Name.ToString
                 End If
             End If
         Next
     End Sub
-
-    Private Function ColorDesdeNombre(ByVal nombre As String) As System.Drawing.Color
-        Dim c As System.Drawing.Color = System.Drawing.Color.FromName(nombre)
-        Dim argb As Integer
-        If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
-            c = System.Drawing.Color.FromArgb(argb)
-        End If
-        Return c
-    End Function
 
     Private Sub AsignarEventos(ByVal elControl As Control)
         Dim miFuncion As New Funcion.Funcion
