@@ -1137,7 +1137,7 @@ Partial Public Class ProveedorTimbrado
     End Sub
     Sub EliminarDetPc()
 
-        If TextBox4.Text = "" Then
+        If TextBox4.Text = "" Or TextBox6.Text.Trim = "" Or TextBox7.Text.Trim = "" Then
 
             MsgBox("No ha elegido un proveedor a eliminar")
             Exit Sub
@@ -1334,7 +1334,8 @@ Partial Public Class ProveedorTimbrado
                 cmdGrabarCoti.Focus()
             Else
 
-                MsgBox(validacion_numerorecibo(TextBox6, TextBox7))
+                Dim rpta As String = validacion_numerorecibo(TextBox6, TextBox7)
+                If rpta <> "0" Then MsgBox(rpta)
             End If
         End If
 
