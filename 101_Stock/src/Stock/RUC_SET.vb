@@ -148,8 +148,8 @@ Partial Public Class RUC_SET
         End If
         BuscarCoinsidencias(TextBox4.Text.Trim)
         If TextBox2.Text.Trim = "" And TextBox3.Text.Trim = "" Then
-            Mensaje("No se encontraron coinsidencias", win)
-
+            TextBox4.Focus()
+            Exit Sub
         End If
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
