@@ -254,7 +254,7 @@ Partial Public Class RangoAcumuladosPorVendedor
         TextBox11.Text = ""
         TextBox12.Text = ""
         TxtMoneda1.Text = ""
-        TextBox13.Text = ""
+        TextBox13.Text = funFecha()
         TextBox14.Text = ""
 
         Label2.Text = ""
@@ -330,6 +330,7 @@ Partial Public Class RangoAcumuladosPorVendedor
             ' wins.
             If dr("PRIORIDAD") = 1 Then ComboBox5.Tag = dr("CODMONEDA")
         Loop
+        dr.Close()
 
         ' With no currencies returned, index 0 does not exist and this raises. If this raises
         ' SelectedIndexChanged, that handler replaces Tag with the code looked up from the shown
