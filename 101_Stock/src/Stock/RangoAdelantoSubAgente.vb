@@ -81,16 +81,27 @@ Partial Public Class RangoAdelantoSubAgente
                     End If
                 End If
                 If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = ColorDesdeNombre(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = ColorDesdeNombre(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
         Next
 
     End Sub
+    ''' <summary>
+    ''' A colour without a known name is stored as its ARGB hex text, so that text is read back.
+    ''' </summary>
+    Private Function ColorDesdeNombre(ByVal nombre As String) As System.Drawing.Color
+        Dim c As System.Drawing.Color = System.Drawing.Color.FromName(nombre)
+        Dim argb As Integer
+        If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, System.Globalization.NumberStyles.HexNumber, System.Globalization.CultureInfo.InvariantCulture, argb) Then
+            c = System.Drawing.Color.FromArgb(argb)
+        End If
+        Return c
+    End Function
     ''' <summary>
     ''' Writes the window state and colours back to ElriVo.xml. Only keys already in the file are
     ''' updated; none are added.
@@ -413,10 +424,10 @@ Partial Public Class RangoAdelantoSubAgente
         End If
         Dim FechaGra1 As String
         Dim FechaGra2 As String
-        ' Recording bounds are the date text, a space, then the time picker's text. The picker
-        ' text is appended whether or not its check box is ticked.
-        FechaGra1 = Fecha3.FechaCadena + " " + textbox20.Text
-        FechaGra2 = Fecha4.FechaCadena + " " + textbox21.Text
+        ' Recording bounds are the date text, a space, then the time picker's text. An unticked
+        ' picker uses the start or end of the day instead.
+        FechaGra1 = Fecha3.FechaCadena + " " + IIf(textbox20.Checked, textbox20.Text, "00:00:00")
+        FechaGra2 = Fecha4.FechaCadena + " " + IIf(textbox21.Checked, textbox21.Text, "23:59:59")
 
         If Fecha3.FechaCadena <> "" And Fecha4.FechaCadena <> "" Then
             condicionVenta = condicionVenta + " AND V.FECGRA BETWEEN CAST('" & FechaGra1 & "' AS DATETIME ) AND CAST('" & FechaGra2 & "' AS DATETIME ) "
