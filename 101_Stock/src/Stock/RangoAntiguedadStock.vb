@@ -118,17 +118,26 @@ Partial Public Class RangoAntiguedadStock
                 End If
                 If clieTam.Value = "RangoAntiguedadStockColor1" Then
                     Dim tam As XmlAttribute = nodeCursor.Attributes.GetNamedItem("value")
-                    ' Color.FromName reads the same name form that ColorChanged stores from
-                    ' Color.Name.
-                    Me.TopLeftColor.Color = Color.FromName(tam.Value.ToString)
+                    ' ColorDesdeNombre reads both name forms that ColorChanged stores from
+                    ' Color.Name: a colour name or an ARGB hex value.
+                    Me.TopLeftColor.Color = ColorDesdeNombre(tam.Value.ToString)
                 End If
                 If clieTam.Value = "RangoAntiguedadStockColor2" Then
                     Dim tam As XmlAttribute = nodeCursor.Attributes.GetNamedItem("value")
-                    Me.BottomRightColor.Color = Color.FromName(tam.Value.ToString)
+                    Me.BottomRightColor.Color = ColorDesdeNombre(tam.Value.ToString)
                 End If
             End If
         Next
     End Sub
+
+    Private Function ColorDesdeNombre(ByVal nombre As String) As Color
+        Dim c As Color = Color.FromName(nombre)
+        Dim argb As Integer
+        If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
+            Return Color.FromArgb(argb)
+        End If
+        Return c
+    End Function
 
     ''' <summary>
     ''' Only entries already present in the file are updated. A missing key is not created, and a
@@ -342,16 +351,19 @@ Partial Public Class RangoAntiguedadStock
     Private Sub cargarcombobox2()
         dr = sentFuncion.lista_moneda(EmpCodigo)
         ComboBox2.Tag = "0"
+        Dim indicePrioridad As Integer = 0
         While dr.Read()
-            ComboBox2.Items.Add(dr("DESMONEDA"))
+            Dim indice As Integer = ComboBox2.Items.Add(dr("DESMONEDA"))
             If dr("PRIORIDAD") = 1 Then
                 ComboBox2.Tag = dr("CODMONEDA")
+                indicePrioridad = indice
             End If
         End While
+        dr.Close()
         ' Needs at least one currency, or index 0 throws. Setting the index raises
-        ' SelectedIndexChanged, which replaces Tag with the code of the first listed description
+        ' SelectedIndexChanged, which replaces Tag with the code of the selected description
         ' and fetches the rate. The rate is fetched again on the next line.
-        ComboBox2.SelectedIndex = 0
+        ComboBox2.SelectedIndex = indicePrioridad
         MonedaCotizacion()
 
 
@@ -457,6 +469,12 @@ Partial Public Class RangoAntiguedadStock
         Return valor.Replace("'", "''")
     End Function
 
+    Private Function FechaSql(ByVal valor As String) As String
+        Dim fecha As Date
+        If Date.TryParse(valor, fecha) Then Return fecha.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture)
+        Return EscaparSql(valor)
+    End Function
+
     ''' <summary>
     ''' Builds the SQL fragments the report reads. Each fragment is either empty or starts with "
     ''' AND ", so it can be appended to a WHERE clause. For each range, both ends give an inclusive
@@ -498,11 +516,11 @@ Partial Public Class RangoAntiguedadStock
 
         End If
 
-        ' Dates go to the server as text inside CAST(... AS DATETIME). SQL Server reads them by
-        ' the session's date format, so the order of day and month depends on that setting.
-        If TextBox2.Text.Trim.Length > 0 And TextBox13.Text.Trim.Length > 0 Then condiciones_compra = " AND C.FECHACOMPRA BETWEEN CAST('" + EscaparSql(TextBox2.Text.Trim) + "' AS DATETIME) AND CAST('" + EscaparSql(TextBox13.Text.Trim) + "' AS DATETIME)"
-        If TextBox2.Text.Trim.Length = 0 And TextBox13.Text.Trim.Length > 0 Then condiciones_compra = " AND C.FECHACOMPRA <= CAST('" + EscaparSql(TextBox13.Text.Trim) + "' AS DATETIME)"
-        If TextBox2.Text.Trim.Length > 0 And TextBox13.Text.Trim.Length = 0 Then condiciones_compra = " AND  C.FECHACOMPRA >= CAST('" + EscaparSql(TextBox2.Text.Trim) + "' AS DATETIME)"
+        ' Dates go to the server as text inside CAST(... AS DATETIME). They are sent as yyyyMMdd,
+        ' which SQL Server reads the same under any session date format.
+        If TextBox2.Text.Trim.Length > 0 And TextBox13.Text.Trim.Length > 0 Then condiciones_compra = " AND C.FECHACOMPRA BETWEEN CAST('" + FechaSql(TextBox2.Text.Trim) + "' AS DATETIME) AND CAST('" + FechaSql(TextBox13.Text.Trim) + "' AS DATETIME)"
+        If TextBox2.Text.Trim.Length = 0 And TextBox13.Text.Trim.Length > 0 Then condiciones_compra = " AND C.FECHACOMPRA <= CAST('" + FechaSql(TextBox13.Text.Trim) + "' AS DATETIME)"
+        If TextBox2.Text.Trim.Length > 0 And TextBox13.Text.Trim.Length = 0 Then condiciones_compra = " AND  C.FECHACOMPRA >= CAST('" + FechaSql(TextBox2.Text.Trim) + "' AS DATETIME)"
 
         ' ISNULL counts a NULL flag as 1. Checked: NULL, 0 and 1 are kept. Unchecked: only NULL
         ' and 1 are kept.
