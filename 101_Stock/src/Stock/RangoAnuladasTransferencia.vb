@@ -70,6 +70,14 @@ Partial Public Class RangoAnuladasTransferencia
         Me.Refresh()
     End Sub
 
+    Private Function ColorDesdeNombre(ByVal nombre As String) As Color
+        Dim c As Color = Color.FromName(nombre)
+        If c.IsKnownColor Then Return c
+        Dim argb As Integer
+        If Integer.TryParse(nombre, System.Globalization.NumberStyles.HexNumber, Nothing, argb) Then Return Color.FromArgb(argb)
+        Return c
+    End Function
+
     Public Sub Configuraciones()
 
         Dim indice As XmlNode
@@ -101,13 +109,12 @@ Partial Public Class RangoAnuladasTransferencia
                 End If
                 If indice.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor1" Then
                     ' Color.FromName does not throw on an unknown name; it returns a non-named
-                    ' colour with ARGB value 0. Only named colours survive the round trip through
-                    ' Color.Name in ColorChanged, because a custom colour's Name is its hex ARGB
-                    ' text.
-                    TopLeftColor.Color = Color.FromName(indice.Attributes.GetNamedItem("value").Value.ToString)
+                    ' colour with ARGB value 0. A custom colour's Name, stored by ColorChanged, is
+                    ' its hex ARGB text, which ColorDesdeNombre reads back as that colour.
+                    TopLeftColor.Color = ColorDesdeNombre(indice.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If indice.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor2" Then
-                    BottomRightColor.Color = Color.FromName(indice.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = ColorDesdeNombre(indice.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -682,10 +689,8 @@ Partial Public Class RangoAnuladasTransferencia
     Public Function Validaciones() As Boolean
 
         If TextBox1.Text.Trim.Length <> 0 And TextBox2.Text.Trim.Length <> 0 Then
-            ' With Option Compare Text these are text comparisons, not numeric ones, and they
-            ' ignore case. "9" > "10" is True, so a range from 9 to 10 is rejected while a range
-            ' from 10 to 9 passes.
-            If TextBox1.Text > TextBox2.Text Then
+            ' Numeric entries are compared as numbers, as the Validated check does.
+            If sentFuncion.validacion_rango_informe(TextBox1, TextBox2) <> "0" Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox2.Focus()
                 Return (False)
