@@ -135,12 +135,12 @@ Partial Public Class RangoBonificados
                 End If
 
                 If nodo.Attributes.GetNamedItem("key").Value = "FacturaVentaColor1" Then
-                    ' Color1 and Color2 are set only by ColorChanged.
-                    nodo.Attributes.GetNamedItem("value").Value = Color1
+                    ' The names are read from the pickers, as ColorChanged does.
+                    nodo.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
                 End If
 
                 If nodo.Attributes.GetNamedItem("key").Value = "FacturaVentaColor2" Then
-                    nodo.Attributes.GetNamedItem("value").Value = Color2
+                    nodo.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
                 End If
 
             End If
@@ -763,6 +763,8 @@ Partial Public Class RangoBonificados
                 TextBox3.Tag = Campo_clave_tablas
                 TextBox3.Text = Campo_numero_tablas
                 Label9.Text = Campo_descripcion_tablas
+                DecimalMoneda()
+                MonedaCotizacion()
             End If
             e.Handled = True
         End If
@@ -794,6 +796,8 @@ Partial Public Class RangoBonificados
                 TextBox3.Tag = Campo_clave_tablas
                 TextBox3.Text = Campo_numero_tablas
                 Label9.Text = Campo_descripcion_tablas
+                DecimalMoneda()
+                MonedaCotizacion()
             End If
             e.Handled = True
         End If
@@ -958,6 +962,12 @@ Partial Public Class RangoBonificados
 
     Private Sub TextBox3_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox3.Validated
         Mensaje(sentFuncion.descripcion_rango(TextBox3, Label9, "NUMMONEDA", "MONEDA", "RTRIM(DESMONEDA)", EmpCodigo))
+        Dim codMoneda As String = sentFuncion.Descripcion_Tabla("CODMONEDA", "MONEDA", "NUMMONEDA", Me.TextBox3.Text, EmpCodigo)
+        If codMoneda <> CStr(TextBox3.Tag) Then
+            TextBox3.Tag = codMoneda
+            DecimalMoneda()
+            MonedaCotizacion()
+        End If
     End Sub
 
     Private Sub TextBox4_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox4.Validated
