@@ -27,7 +27,7 @@ Partial Public Class RangoCargaDiaria
     Dim condicion, orden As String
     ''' <summary>
     ''' Names of the two gradient colours. _Closing writes them to the settings file, and they are
-    ''' only assigned in ColorChanged.
+    ''' assigned in ColorChanged and again in _Closing just before writing.
     ''' </summary>
     Dim Color1, Color2 As String
 
@@ -35,11 +35,11 @@ Partial Public Class RangoCargaDiaria
     '*       Este proceso gradua de color el fondo del formulario           *
     '************************************************************************
     '-----------------------------------------------------------------------------------------------------------------------------
-    Private Sub ColorChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged
+    Private Sub ColorChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
 
         ' Color.Name gives a known name such as "Control" for system and named colours, and a hex
-        ' ARGB string for other colours. Configuraciones reads the value back with Color.FromName.
+        ' ARGB string for other colours. Configuraciones reads the value back by name or as hex ARGB.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -111,15 +111,24 @@ Partial Public Class RangoCargaDiaria
                 End If
 
                 If n.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    Me.TopLeftColor.Color = Color.FromName(n.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = LeerColor(n.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
                 If n.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    Me.BottomRightColor.Color = Color.FromName(n.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = LeerColor(n.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
+
+    Private Function LeerColor(ByVal valor As String) As Color
+        Dim c As Color = Color.FromName(valor)
+        Dim argb As Integer
+        If Not c.IsKnownColor AndAlso Integer.TryParse(valor, System.Globalization.NumberStyles.HexNumber, Nothing, argb) Then
+            c = Color.FromArgb(argb)
+        End If
+        Return c
+    End Function
 
     ''' <summary>
     ''' Reloads the file at close time instead of reusing a copy from load time. Entries written by
@@ -143,6 +152,9 @@ Partial Public Class RangoCargaDiaria
 
         myXmlDoc = New XmlDocument
         myXmlDoc.Load(ConfigFileInf.FullName)
+
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
 
         ' Only entries that already exist are updated; missing keys are never added. The three
         ' keys must therefore be present in the file for state and colours to persist.
@@ -228,7 +240,7 @@ Partial Public Class RangoCargaDiaria
         ' Both dates start at today's short date in the current culture's format.
         Fecha1.Text = Now.ToShortDateString
         Fecha2.Text = Now.ToShortDateString
-        Fecha2.Focus()
+        Fecha1.Focus()
 
     End Sub
 
@@ -275,7 +287,7 @@ Partial Public Class RangoCargaDiaria
         Limpiar()
         AsignarEventos(Me)
         Configuraciones()
-        Fecha2.Focus()
+        Me.ActiveControl = Fecha1
     End Sub
 
     Private Sub cmdMostrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMostrar.Click
