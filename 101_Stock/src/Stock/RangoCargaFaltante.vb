@@ -28,7 +28,7 @@ Partial Public Class RangoCargaFaltante
 
 
     ' Add Code for Colorpicker control
-    Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles BottomRightColor.ColorChanged
+    Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
        Me.Refresh()
        ' Colours are stored by name so that Configuraciones can rebuild them with Color.FromName.
        Color1 = TopLeftColor.Color.Name.ToString
