@@ -14,14 +14,14 @@ Partial Class RangoCargaMensual
     Private Color2 As String
 
     ''' <summary>
-    ''' Only the bottom-right picker raises this handler, yet both colours are captured. Color1 and
+    ''' Either picker raises this handler, and both colours are captured. Color1 and
     ''' Color2 are assigned only here, and _Closing writes them to the file as they stand.
     ''' </summary>
-    Private Sub ColorChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged
+    Private Sub ColorChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         ' Repaints the gradient with the new colour at once.
         Me.Refresh()
 
-        ' Name is the text that Color.FromName reads back in Configuraciones.
+        ' Name is the text that Funcion.AColor reads back in Configuraciones.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
 
@@ -101,11 +101,11 @@ Partial Class RangoCargaMensual
                 End If
                 ' Para que el formulario se muestre con el color que el usuario quiere
                 If Raiz.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    Me.TopLeftColor.Color = Color.FromName(Raiz.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(Raiz.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 ' Para que el formulario se muestre con el color que el usuario quiere
                 If Raiz.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    Me.BottomRightColor.Color = Color.FromName(Raiz.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(Raiz.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
