@@ -18,8 +18,8 @@ Partial Public Class RangoCargaMensualCobrado
     Dim condicion, condicion2, orden, Color1, Color2 As String
 
     ''' <summary>
-    ''' Handles only BottomRightColor. Color1 and Color2 are assigned nowhere else, and _Closing
-    ''' writes back whatever they hold.
+    ''' Handles only BottomRightColor. _Closing also assigns Color1 and Color2 from the current
+    ''' colours before writing them back.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles BottomRightColor.ColorChanged
         Me.Refresh()
@@ -97,6 +97,8 @@ Partial Public Class RangoCargaMensualCobrado
     ''' is saved back beside the executable, so that folder must be writable when the form closes.
     ''' </summary>
     Private Sub _Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
         Dim Exe As Reflection.Assembly = Reflection.Assembly.GetExecutingAssembly
         Dim fic As String = Exe.Location
         Dim ruta As String = fic
@@ -304,7 +306,7 @@ Partial Public Class RangoCargaMensualCobrado
             TextBox6.Focus()
         End If
         If KeyAscii = 42 Then
-            Mensaje(Fecha1.Mensaje, Nothing)
+            Mensaje(Fecha2.Mensaje, Nothing)
         End If
     End Sub
 
