@@ -13,8 +13,8 @@ Partial Public Class RangoCargaMensualTotal
     Dim Color1 As String, Color2 As String
 
     ''' <summary>
-    ''' Only BottomRightColor is wired here, so Color1 and Color2 are captured together only when
-    ''' that picker changes. _Closing writes whatever these two fields hold.
+    ''' Only BottomRightColor is wired here, so after load Color1 and Color2 are captured together
+    ''' only when that picker changes. _Closing writes whatever these two fields hold.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged
         ' Repaints first so the new gradient shows at once.
@@ -79,16 +79,34 @@ Partial Public Class RangoCargaMensualTotal
                     End If
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    ' Colours are stored by name and rebuilt with Color.FromName, so the value
-                    ' written on closing must be a name FromName can read back.
-                    TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    ' Colours are stored as Color.Name: a known colour name, or the hex ARGB
+                    ' value for other colours. LeerColor reads both back.
+                    TopLeftColor.Color = LeerColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = LeerColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
     End Sub
+
+    ''' <summary>
+    ''' Rebuilds a stored colour from a known colour name or from the hex ARGB value that
+    ''' Color.Name gives for other colours.
+    ''' </summary>
+    Private Function LeerColor(ByVal valor As String) As Color
+        Dim c As Color = Color.FromName(valor)
+        If Not c.IsKnownColor Then
+            Try
+                c = Color.FromArgb(Convert.ToInt32(valor, 16))
+            Catch
+                ' Not a hex value; keep the FromName result.
+            End Try
+        End If
+        Return c
+    End Function
 
     ''' <summary>
     ''' Writes back the same three keys that Configuraciones reads. It only updates entries that
