@@ -28,7 +28,7 @@ Partial Public Class RangoClienteSinMovimiento
 
     ''' <summary>
     ''' Refresh repaints the gradient with the new colours. The stored Name is read back with
-    ''' Color.FromName in Configuraciones.
+    ''' Funcion.AColor in Configuraciones.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
@@ -100,10 +100,10 @@ Partial Public Class RangoClienteSinMovimiento
                     End If
                 End If
                 If elem.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    Me.TopLeftColor.Color = Color.FromName(elem.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(elem.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If elem.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    Me.BottomRightColor.Color = Color.FromName(elem.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(elem.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
