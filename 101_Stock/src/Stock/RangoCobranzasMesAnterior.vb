@@ -319,7 +319,7 @@ Partial Public Class RangoCobranzasMesAnterior
             TextBox6.Focus()
         End If
         If KeyAscii = 42 Then
-            Mensaje(Fecha1.Mensaje)
+            Mensaje(Fecha2.Mensaje)
         End If
     End Sub
 
@@ -427,9 +427,9 @@ Partial Public Class RangoCobranzasMesAnterior
                 Return False
             End If
         End If
-        ' The sale cut-off comes from Fecha1's month alone, so both dates must share a month
-        ' number.
-        If Not (Fecha1.FechaDate.Month = Fecha2.FechaDate.Month) Then
+        ' The sale cut-off comes from Fecha1's month alone, so both dates must fall in the same
+        ' month of the same year.
+        If Not (Fecha1.FechaDate.Month = Fecha2.FechaDate.Month And Fecha1.FechaDate.Year = Fecha2.FechaDate.Year) Then
             Mensaje("El mes ingresado debe ser el mismo!")
             Fecha1.Focus()
             Return False
