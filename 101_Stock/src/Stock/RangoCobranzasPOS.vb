@@ -90,9 +90,9 @@ Partial Public Class RangoCobranzasPOS
                     End If
                 End If
 
-                ' Color.FromName expects a colour name such as those written by ColorChanged.
-                If myNode.Attributes.GetNamedItem("key").Value = "RangoCobranzasPOSColor1" Then Me.TopLeftColor.Color = Color.FromName(myNode.Attributes.GetNamedItem("value").Value.ToString)
-                If myNode.Attributes.GetNamedItem("key").Value = "RangoCobranzasPOSColor2" Then Me.BottomRightColor.Color = Color.FromName(myNode.Attributes.GetNamedItem("value").Value.ToString)
+                ' LeerColor reads both the colour names and the hex ARGB names written by ColorChanged.
+                If myNode.Attributes.GetNamedItem("key").Value = "RangoCobranzasPOSColor1" Then Me.TopLeftColor.Color = LeerColor(myNode.Attributes.GetNamedItem("value").Value.ToString)
+                If myNode.Attributes.GetNamedItem("key").Value = "RangoCobranzasPOSColor2" Then Me.BottomRightColor.Color = LeerColor(myNode.Attributes.GetNamedItem("value").Value.ToString)
 
             End If
         Next
@@ -631,11 +631,10 @@ Partial Public Class RangoCobranzasPOS
         If TextBox3.Text.Trim.Length <> 0 And TextBox4.Text.Trim.Length <> 0 Then condiciones = condiciones & "AND E.NUMEQUIPO >= '" & SinComillas(TextBox3.Text.Trim) & "' " & "AND E.NUMEQUIPO <= '" & SinComillas(TextBox4.Text.Trim) & "' "
         If TextBox3.Text.Trim.Length <> 0 And TextBox4.Text.Trim.Length = 0 Then condiciones = condiciones & "AND E.NUMEQUIPO >= '" & SinComillas(TextBox3.Text.Trim) & "' "
         If TextBox3.Text.Trim.Length = 0 And TextBox4.Text.Trim.Length <> 0 Then condiciones = condiciones & "AND E.NUMEQUIPO <= '" & SinComillas(TextBox4.Text.Trim) & "' "
-        ' BETWEEN includes both ends. The text cast is the date as Validaciones left it in the
-        ' box.
-        If TextBox1.Text.Trim.Length <> 0 And TextBox2.Text.Trim.Length <> 0 Then condiciones = condiciones & "AND C.FECHAPROCESO BETWEEN CAST('" & SinComillas(TextBox1.Text.Trim) & "' AS DATETIME) AND CAST('" & SinComillas(TextBox2.Text.Trim) & "' AS DATETIME) "
-        If TextBox1.Text.Trim.Length <> 0 And TextBox2.Text.Trim.Length = 0 Then condiciones = condiciones & "AND C.FECHAPROCESO >= CAST('" & SinComillas(TextBox1.Text.Trim) & "' AS DATETIME) "
-        If TextBox1.Text.Trim.Length = 0 And TextBox2.Text.Trim.Length <> 0 Then condiciones = condiciones & "AND C.FECHAPROCESO <= CAST('" & SinComillas(TextBox2.Text.Trim) & "' AS DATETIME) "
+        ' BETWEEN includes both ends. The text cast is the date from the box written as yyyyMMdd.
+        If TextBox1.Text.Trim.Length <> 0 And TextBox2.Text.Trim.Length <> 0 Then condiciones = condiciones & "AND C.FECHAPROCESO BETWEEN CAST('" & Format(CDate(TextBox1.Text.Trim), "yyyyMMdd") & "' AS DATETIME) AND CAST('" & Format(CDate(TextBox2.Text.Trim), "yyyyMMdd") & "' AS DATETIME) "
+        If TextBox1.Text.Trim.Length <> 0 And TextBox2.Text.Trim.Length = 0 Then condiciones = condiciones & "AND C.FECHAPROCESO >= CAST('" & Format(CDate(TextBox1.Text.Trim), "yyyyMMdd") & "' AS DATETIME) "
+        If TextBox1.Text.Trim.Length = 0 And TextBox2.Text.Trim.Length <> 0 Then condiciones = condiciones & "AND C.FECHAPROCESO <= CAST('" & Format(CDate(TextBox2.Text.Trim), "yyyyMMdd") & "' AS DATETIME) "
     End Sub
 
     ''' <summary>
@@ -644,6 +643,16 @@ Partial Public Class RangoCobranzasPOS
     ''' </summary>
     Private Function SinComillas(ByVal valor As String) As String
         Return valor.Replace("'", "''")
+    End Function
+
+    Private Function LeerColor(ByVal valor As String) As Color
+        Dim c As Color = Color.FromName(valor)
+        If c.IsKnownColor Then Return c
+        Try
+            Return Color.FromArgb(Convert.ToInt32(valor, 16))
+        Catch
+            Return c
+        End Try
     End Function
 
 End Class
