@@ -34,11 +34,19 @@ Partial Public Class RangoCobranzasVendedorVenta
 
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
-        ' Color.Name is what the Closing handler writes back, and Color.FromName reads it on the
+        ' Color.Name is what the Closing handler writes back, and LeerColor reads it on the
         ' next load.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
+    Private Function LeerColor(ByVal valor As String) As Color
+        Dim c As Color = Color.FromName(valor)
+        Dim argb As Integer
+        If Not c.IsKnownColor AndAlso Integer.TryParse(valor, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
+            Return Color.FromArgb(argb)
+        End If
+        Return c
+    End Function
     Protected Overrides Sub OnPaintBackground(ByVal e As PaintEventArgs)
         Dim Brush As Brush
         Try
@@ -86,11 +94,11 @@ Partial Public Class RangoCobranzasVendedorVenta
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If node.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor1" Then
-                    TopLeftColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                If node.Attributes.GetNamedItem("key").Value = "RangoCobranzasVendedorVentaColor1" Then
+                    TopLeftColor.Color = LeerColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If node.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor2" Then
-                    BottomRightColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                If node.Attributes.GetNamedItem("key").Value = "RangoCobranzasVendedorVentaColor2" Then
+                    BottomRightColor.Color = LeerColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next node
@@ -374,8 +382,8 @@ Partial Public Class RangoCobranzasVendedorVenta
             tecla = 0
         Else
 
-            ' Backspace is excluded so deleting does not re-add a slash.
-            If tecla <> 8 Then
+            ' Backspace and Enter are excluded so deleting or confirming does not add a slash.
+            If tecla <> 8 And tecla <> 13 Then
                 ' The slash is added before the typed character lands, so typing eight digits
                 ' gives dd/mm/yyyy within MaxLength 10, e.g. "05" then "0" becomes "05/0".
                 If Me.TextBox2.Text.Length = 2 Or Me.TextBox2.Text.Length = 5 Then
@@ -402,7 +410,7 @@ Partial Public Class RangoCobranzasVendedorVenta
             tecla = 0
         Else
 
-            If tecla <> 8 Then
+            If tecla <> 8 And tecla <> 13 Then
                 If Me.TextBox13.Text.Length = 2 Or Me.TextBox13.Text.Length = 5 Then
                     Me.TextBox13.AppendText("/")
                 End If
@@ -625,7 +633,7 @@ Partial Public Class RangoCobranzasVendedorVenta
             tecla = 0
         Else
 
-            If tecla <> 8 Then
+            If tecla <> 8 And tecla <> 13 Then
                 If Me.TextBox3.Text.Length = 2 Or Me.TextBox3.Text.Length = 5 Then
                     Me.TextBox3.AppendText("/")
                 End If
@@ -651,7 +659,7 @@ Partial Public Class RangoCobranzasVendedorVenta
             tecla = 0
         Else
 
-            If tecla <> 8 Then
+            If tecla <> 8 And tecla <> 13 Then
                 If Me.TextBox1.Text.Length = 2 Or Me.TextBox1.Text.Length = 5 Then
                     Me.TextBox1.AppendText("/")
                 End If
