@@ -557,9 +557,9 @@ Partial Public Class RangoColor
 
             If elBuscador.DialogResult = System.Windows.Forms.DialogResult.OK Then
                 Dim row As parametros = elBuscador.ResultadoBusqueda
-                Me.TextBox1.Tag = row.CodBuscar
-                Me.TextBox2.Text = sentFuncion.Descripcion_Tabla("NUMCOLOR", "COLOR", "NUMCOLOR", TextBox1.Tag, stock.Principal.EmpCodigo)
-                Me.Label4.Text = sentFuncion.Descripcion_Tabla("DESCOLOR", "COLOR", "NUMCOLOR", TextBox1.Tag, stock.Principal.EmpCodigo)
+                Me.TextBox2.Tag = row.CodBuscar
+                Me.TextBox2.Text = sentFuncion.Descripcion_Tabla("NUMCOLOR", "COLOR", "NUMCOLOR", TextBox2.Tag, stock.Principal.EmpCodigo)
+                Me.Label4.Text = sentFuncion.Descripcion_Tabla("DESCOLOR", "COLOR", "NUMCOLOR", TextBox2.Tag, stock.Principal.EmpCodigo)
             End If
 
             elBuscador.Dispose()
@@ -634,7 +634,7 @@ Partial Public Class RangoColor
 
         ' "0" is skipped and not looked up. When the code is not found, the description is cleared
         ' and focus returns to the box so it can be corrected.
-        If TextBox1.Text <> "0" Then
+        If TextBox1.Text <> "0" And TextBox1.Text.Trim.Length() <> 0 Then
             ' Tag keeps the lookup result and is compared to False on the next line.
             TextBox1.Tag = sentFuncion.Validar_Tabla_cod_string("NUMCOLOR", "COLOR", "NUMCOLOR", TextBox1.Text, stock.Principal.EmpCodigo)
             If TextBox1.Tag = False Then
@@ -654,7 +654,7 @@ Partial Public Class RangoColor
 
         ' "0" is skipped and not looked up. When the code is not found, the description is cleared
         ' and focus returns to the box so it can be corrected.
-        If TextBox2.Text <> "0" Then
+        If TextBox2.Text <> "0" And TextBox2.Text.Trim.Length() <> 0 Then
             ' Tag keeps the lookup result and is compared to False on the next line.
             TextBox2.Tag = sentFuncion.Validar_Tabla_cod_string("NUMCOLOR", "COLOR", "NUMCOLOR", TextBox2.Text, stock.Principal.EmpCodigo)
             If TextBox2.Tag = False Then
