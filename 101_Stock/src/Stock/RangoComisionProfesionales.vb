@@ -52,6 +52,14 @@ Partial Public Class RangoComisionProfesionales
         Me.Refresh()
     End Sub
 
+    Private Function ColorDesdeNombre(ByVal nombre As String) As Color
+        Dim c As Color = Color.FromName(nombre)
+        If c.IsKnownColor Then Return c
+        Dim argb As Integer
+        If Integer.TryParse(nombre, System.Globalization.NumberStyles.HexNumber, Nothing, argb) Then Return Color.FromArgb(argb)
+        Return c
+    End Function
+
     Public Sub Configuraciones()
         Dim dl As Assembly
         Dim sacarPath As String
@@ -76,10 +84,10 @@ Partial Public Class RangoComisionProfesionales
                     End If
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoComisionProfesionalesColor1" Then
-                    TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = ColorDesdeNombre(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoComisionProfesionalesColor2" Then
-                    BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = ColorDesdeNombre(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
@@ -231,6 +239,7 @@ Partial Public Class RangoComisionProfesionales
                 ComboBox5.Tag = dr.Item("CODMONEDA")
             End If
         End While
+        dr.Close()
         ' Choosing index 0 after Clear can raise ComboBox5_SelectedIndexChanged, which replaces
         ' Tag with the code found for that item's description. With no currencies, this line
         ' throws.
@@ -317,11 +326,11 @@ Partial Public Class RangoComisionProfesionales
         If CheckBox3.Checked = False Then
             Me.condiciones = Me.sentFuncion.armar_condiciones_informe(Me.condiciones, "CP.NUMCLIENTE", Me.TextBox7, Me.TextBox10, 10, 0)
             ' Single quotes are doubled so typed text cannot end the SQL literal. The text goes to
-            ' the server exactly as shown in the box, so the server's date settings decide how day
-            ' and month are read. If both dates are empty, no date filter is added.
-            If TextBox2.Text.Trim.Length > 0 And TextBox13.Text.Trim.Length > 0 Then condiciones &= " AND V.FECHAVENTA BETWEEN CAST('" & TextBox2.Text.Replace("'", "''") & "' AS DATETIME) AND CAST('" & TextBox13.Text.Replace("'", "''") & "' AS DATETIME)"
-            If TextBox2.Text.Trim.Length = 0 And TextBox13.Text.Trim.Length > 0 Then condiciones &= " AND V.FECHAVENTA <= CAST('" & TextBox13.Text.Replace("'", "''") & "' AS DATETIME)"
-            If TextBox2.Text.Trim.Length > 0 And TextBox13.Text.Trim.Length = 0 Then condiciones &= " AND V.FECHAVENTA >= CAST('" & TextBox2.Text.Replace("'", "''") & "' AS DATETIME)"
+            ' the server exactly as shown in the box and is read there as dd/mm/yyyy. If both
+            ' dates are empty, no date filter is added.
+            If TextBox2.Text.Trim.Length > 0 And TextBox13.Text.Trim.Length > 0 Then condiciones &= " AND V.FECHAVENTA BETWEEN CONVERT(DATETIME, '" & TextBox2.Text.Replace("'", "''") & "', 103) AND CONVERT(DATETIME, '" & TextBox13.Text.Replace("'", "''") & "', 103)"
+            If TextBox2.Text.Trim.Length = 0 And TextBox13.Text.Trim.Length > 0 Then condiciones &= " AND V.FECHAVENTA <= CONVERT(DATETIME, '" & TextBox13.Text.Replace("'", "''") & "', 103)"
+            If TextBox2.Text.Trim.Length > 0 And TextBox13.Text.Trim.Length = 0 Then condiciones &= " AND V.FECHAVENTA >= CONVERT(DATETIME, '" & TextBox2.Text.Replace("'", "''") & "', 103)"
         End If
 
         ' The cases must follow the item order in CargarCombo. With no selection, orden stays
@@ -351,7 +360,7 @@ Partial Public Class RangoComisionProfesionales
         If InStr(Caracteres, Chr(Tecla)) = 0 Then Tecla = 0
         ' KeyPress runs before the character is inserted, so the slash lands first. With "01"
         ' already typed, pressing 0 gives "01/0", building dd/MM/yyyy within MaxLength 10.
-        If Not (Tecla = 8) And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) And e.KeyChar <> "/" Then
+        If Not (Tecla = 8) And Tecla <> 0 And Tecla <> 13 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) And e.KeyChar <> "/" Then
             Me.TextBox2.AppendText("/")
         End If
         If Tecla = Teclas.Enter Then TextBox13.Focus()
@@ -371,7 +380,7 @@ Partial Public Class RangoComisionProfesionales
         Dim Caracteres
         Caracteres = "/0123456789*" & vbBack & Chr(13)
         If InStr(Caracteres, Chr(Tecla)) = 0 Then Tecla = 0
-        If Not (Tecla = 8) And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) And e.KeyChar <> "/" Then
+        If Not (Tecla = 8) And Tecla <> 0 And Tecla <> 13 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) And e.KeyChar <> "/" Then
             Me.TextBox13.AppendText("/")
         End If
         If Tecla = Teclas.Enter Then cmdMostrar.Focus()
