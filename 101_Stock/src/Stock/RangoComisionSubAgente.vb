@@ -30,8 +30,8 @@ Partial Public Class RangoComisionSubAgente
         ' Repaints so OnPaintBackground uses the new colours.
         Me.Refresh()
 
-        ' Color1 and Color2 are only assigned here and are what _Closing saves. A colour name is
-        ' stored so Configuraciones can rebuild it with Color.FromName.
+        ' Color1 and Color2 are only assigned here and are what _Closing saves. A colour name, or
+        ' a hex ARGB value for a custom colour, is stored so Configuraciones can rebuild it.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -90,14 +90,25 @@ Partial Public Class RangoComisionSubAgente
                     End If
                 End If
                 If Nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = ColorDesdeTexto(Nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If Nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = ColorDesdeTexto(Nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
+    ''' <summary>
+    ''' Rebuilds a colour from a known colour name or, for a custom colour, from its hex ARGB value.
+    ''' </summary>
+    Private Function ColorDesdeTexto(ByVal valor As String) As System.Drawing.Color
+        Dim c As System.Drawing.Color = System.Drawing.Color.FromName(valor)
+        Dim argb As Integer
+        If Not c.IsKnownColor AndAlso Integer.TryParse(valor, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
+            c = System.Drawing.Color.FromArgb(argb)
+        End If
+        Return c
+    End Function
     '*****************************************************************************************************'
     '*****************************************************************************************************'
     ' Funcion que guarda las configuraciones para reiniciar la pantalla
