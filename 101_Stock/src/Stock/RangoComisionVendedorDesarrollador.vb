@@ -342,7 +342,7 @@ Partial Public Class RangoComisionVendedorDesarrollador
 
         Select Case e.KeyCode
             Case Keys.Up
-                TxtMoneda1.Focus()
+                TxtMoneda2.Focus()
                 e.Handled = True
             Case Keys.Down
                 Me.TextBox10.Focus()
@@ -564,9 +564,9 @@ Partial Public Class RangoComisionVendedorDesarrollador
         If fileName = "" Then
             Mensaje("No ha Seleccionado directorio para exportar")
         Else
-            ds = informe.infComisionSupervisor(TextBox9.Text, _
+            ds = informe.infComisionVendedorDesarrollador(TextBox9.Text, _
         TextBox10.Text, Label18.Text, Label20.Text, TextBox1.Text, TextBox2.Text, Label2.Text, Label4.Text, Fecha1.FechaCadena, Fecha2.FechaCadena, TxtMoneda1.TxtMonedaBase, _
-        condicion, condicionDevolucion)
+        condicion, condicionDevolucion, TxtMoneda2.TxtMonedaBase)
             CreaObjetoExcel(ds, fileName)
         End If
     End Sub
