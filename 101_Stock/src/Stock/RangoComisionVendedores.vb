@@ -583,6 +583,8 @@ Dim canDecimales As Integer
                 TextBox3.Tag = Campo_clave_tablas
                 TextBox3.Text = Campo_numero_tablas
                 Label9.Text = Campo_descripcion_tablas
+                DecimalMoneda()
+                MonedaCotizacion()
             End If
             e.Handled = True
         End If
@@ -606,6 +608,8 @@ Dim canDecimales As Integer
                 TextBox3.Tag = Campo_clave_tablas
                 TextBox3.Text = Campo_numero_tablas
                 Label9.Text = Campo_descripcion_tablas
+                DecimalMoneda()
+                MonedaCotizacion()
             End If
             KeyAscii = 0
         End If
