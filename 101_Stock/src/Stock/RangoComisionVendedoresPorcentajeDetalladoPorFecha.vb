@@ -102,10 +102,10 @@ Partial Public Class RangoComisionVendedoresPorcentajeDetalladoPorFecha
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If xNodo.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor1" Then
+                If xNodo.Attributes.GetNamedItem("key").Value = "RangoComisionVendedoresPorcentajeDetalladoPorFechaColor1" Then
                     TopLeftColor.Color = Drawing.Color.FromName(xNodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If xNodo.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor2" Then
+                If xNodo.Attributes.GetNamedItem("key").Value = "RangoComisionVendedoresPorcentajeDetalladoPorFechaColor2" Then
                     BottomRightColor.Color = Color.FromName(xNodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
@@ -265,6 +265,7 @@ Partial Public Class RangoComisionVendedoresPorcentajeDetalladoPorFecha
                 ComboBox5.Tag = dr("CODMONEDA")
             End If
         Loop
+        dr.Close()
         ' This raises SelectedIndexChanged, which replaces Tag by looking up the text of item 0.
         ComboBox5.SelectedIndex = 0
         MonedaCotizacion()
@@ -389,7 +390,7 @@ Partial Public Class RangoComisionVendedoresPorcentajeDetalladoPorFecha
         End If
         ' A slash is appended once the text reaches 2 or 5 characters, so eight typed digits give
         ' dd/mm/yyyy.
-        If KeyAscii <> Keys.Back And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) And e.KeyChar <> "/" Then
+        If KeyAscii <> 0 And KeyAscii <> Keys.Enter And KeyAscii <> Keys.Back And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) And e.KeyChar <> "/" Then
             TextBox2.AppendText("/")
         End If
         If KeyAscii = Keys.Enter Then
