@@ -101,11 +101,11 @@ Partial Public Class RangoComisionVendedoresPorcentajeResumenPorCobros
 
                 End If
 
-                If n1.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor1" Then
+                If n1.Attributes.GetNamedItem("key").Value = "RangoComisionVendedoresPorcentajeResumenPorCobrosColor1" Then
                     Me.TopLeftColor.Color = Color.FromName(n1.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
-                If n1.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor2" Then
+                If n1.Attributes.GetNamedItem("key").Value = "RangoComisionVendedoresPorcentajeResumenPorCobrosColor2" Then
                     Me.BottomRightColor.Color = Color.FromName(n1.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
@@ -297,14 +297,17 @@ Partial Public Class RangoComisionVendedoresPorcentajeResumenPorCobros
     Private Sub cargarcombobox5()
         Me.dr = sentFuncion.lista_moneda(EmpCodigo)
         Me.ComboBox5.Tag = "0"
+        Dim indice As Integer = 0
         While dr.Read
-            Me.ComboBox5.Items.Add(dr("DESMONEDA"))
+            Dim pos As Integer = Me.ComboBox5.Items.Add(dr("DESMONEDA"))
             If dr("PRIORIDAD") = 1 Then
                 Me.ComboBox5.Tag = dr("CODMONEDA")
+                indice = pos
             End If
         End While
+        dr.Close()
         ' Throws when lista_moneda returns no currencies.
-        Me.ComboBox5.SelectedIndex = 0
+        Me.ComboBox5.SelectedIndex = indice
     End Sub
 
     ''' <summary>
