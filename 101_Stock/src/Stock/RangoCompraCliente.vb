@@ -74,15 +74,23 @@ Partial Public Class RangoCompraCliente
                     End If
                 End If
                 If tmpNODETemp.Attributes.GetNamedItem("key").Value = "RangoVentasPorRubroColor1" Then
-                    ' Colours are kept by name and rebuilt with Color.FromName.
-                    TopLeftColor.Color = Color.FromName(tmpNODETemp.Attributes.GetNamedItem("value").Value.ToString)
+                    ' Colours are kept by name, or as ARGB hex when the colour has no name.
+                    TopLeftColor.Color = ColorDesdeTexto(tmpNODETemp.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If tmpNODETemp.Attributes.GetNamedItem("key").Value = "RangoVentasPorRubroColor2" Then
-                    BottomRightColor.Color = Color.FromName(tmpNODETemp.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = ColorDesdeTexto(tmpNODETemp.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
+    Private Function ColorDesdeTexto(ByVal valor As String) As Color
+        Dim c As Color = Color.FromName(valor)
+        Dim argb As Integer
+        If Not c.IsKnownColor AndAlso Integer.TryParse(valor, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
+            c = Color.FromArgb(argb)
+        End If
+        Return c
+    End Function
     ''' <summary>
     ''' Only keys already in the file are updated; none are added, and Save rewrites the whole file.
     ''' </summary>
@@ -195,7 +203,7 @@ Partial Public Class RangoCompraCliente
         Label7.Text = ""
         Label8.Text = ""
         Label11.Text = ""
-        Label12.Text = ""
+        Label10.Text = ""
         ' Must run after the labels are cleared, or Label11 would lose the branch name it sets.
         cargarsucursal()
         Fecha2.Text = Now.ToShortDateString
@@ -216,8 +224,8 @@ Partial Public Class RangoCompraCliente
 #End Region
 
     Private Sub InformeProductos_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Order matters. Handlers and fonts come first. Limpiar runs before texto because Limpiar
-        ' blanks Label12 and texto writes its caption. Configuraciones runs last so saved colours
+        ' Order matters. Handlers and fonts come first. Limpiar clears the criteria and texto
+        ' writes the captions. Configuraciones runs last so saved colours
         ' and window state replace the designer values.
         AsignarEventos(Me)
         Limpiar()
