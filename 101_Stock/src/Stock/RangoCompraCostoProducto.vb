@@ -65,11 +65,11 @@ Partial Public Class RangoCompraCostoProducto
                         Me.WindowState = System.Windows.Forms.FormWindowState.Normal
                     End If
                 End If
-                If node.Attributes.GetNamedItem("key").Value = "OrdenCompraColor1" Then
+                If node.Attributes.GetNamedItem("key").Value = "RangoCompraCostoProductoColor1" Then
                     ' Colours are stored by name and resolved with Color.FromName.
                     TopLeftColor.Color = Drawing.Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If node.Attributes.GetNamedItem("key").Value = "OrdenCompraColor2" Then
+                If node.Attributes.GetNamedItem("key").Value = "RangoCompraCostoProductoColor2" Then
                     BottomRightColor.Color = Drawing.Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
