@@ -516,6 +516,8 @@ Partial Public Class RangoCompraCuentaCosto
                 ' stay in the box.
                 TxtConta1.Cuenta = "0"
                 TxtConta1.Text = ""
+                TxtConta1.Tag = 0
+                Label8.Text = ""
                 TxtConta1.Mask = TxtConta1.Mask
                 TxtConta1.Focus()
             End If
@@ -536,6 +538,8 @@ Partial Public Class RangoCompraCuentaCosto
                 Mensaje("La cuenta contable no existe, ingrese otra")
                 TxtConta2.Cuenta = "0"
                 TxtConta2.Text = ""
+                TxtConta2.Tag = 0
+                Label28.Text = ""
                 TxtConta2.Mask = TxtConta2.Mask
                 TxtConta2.Focus()
             End If
