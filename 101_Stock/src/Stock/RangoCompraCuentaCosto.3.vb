@@ -90,10 +90,10 @@ Partial Public Class RangoCompraCuentaCosto
             cond = cond & " AND TC.NUMTIPOCOMPRO >= '" & TextBox11.Text.Trim.Replace("'", "''") & "' AND TC.NUMTIPOCOMPRO <= '" & TextBox10.Text.Trim.Replace("'", "''") & "' "
         End If
         If TextBox10.Text.Trim.Length <> 0 And TextBox11.Text.Trim.Length = 0 Then
-            cond = cond & " AND TC.NUMTIPOCOMPRO >= '" & TextBox10.Text.Trim.Replace("'", "''") & "' "
+            cond = cond & " AND TC.NUMTIPOCOMPRO <= '" & TextBox10.Text.Trim.Replace("'", "''") & "' "
         End If
         If TextBox10.Text.Trim.Length = 0 And TextBox11.Text.Trim.Length <> 0 Then
-            cond = cond & " AND TC.NUMTIPOCOMPRO <= '" & TextBox11.Text.Trim.Replace("'", "''") & "' "
+            cond = cond & " AND TC.NUMTIPOCOMPRO >= '" & TextBox11.Text.Trim.Replace("'", "''") & "' "
         End If
         If TxtConta1.Cuenta <> "" And TxtConta2.Cuenta <> "" Then
             cond = cond & "AND PL.NUMPLANCUENTA >= '" & TxtConta1.Cuenta.Replace("'", "''") & "' AND PL.NUMPLANCUENTA <= '" & TxtConta2.Cuenta.Replace("'", "''") & "' "
