@@ -166,7 +166,7 @@ Partial Public Class RangoCompraCuentaCosto
         Label27.Text = "Desde Cuenta"
         Label29.Text = "Hasta Cuenta"
         Label9.Text = "Desde Producto"
-        Label13.Text = "Desde Producto"
+        Label13.Text = "Hasta Producto"
         Label33.Text = "Desde Centro"
         Label31.Text = "Hasta Centro"
         Label35.Text = "Desde Rubro"
