@@ -67,7 +67,7 @@ Partial Public Class RangoComprasIVA
         xmld.Load(objFile.FullName)
         For Each xmlnode As Xml.XmlNode In xmld("configuration")("Usuario")
             If xmlnode.Name = "add" Then
-                If xmlnode.Attributes.GetNamedItem("key").Value = "RangoVentasPorRubro" Then
+                If xmlnode.Attributes.GetNamedItem("key").Value = "RangoComprasIVA" Then
                     If xmlnode.Attributes.GetNamedItem("value").Value = "1" Then
                         Me.WindowState = FormWindowState.Maximized
                     Else
@@ -198,7 +198,7 @@ Partial Public Class RangoComprasIVA
         Label7.Text = ""
         Label8.Text = ""
         Label11.Text = ""
-        Label12.Text = ""
+        Label10.Text = ""
         ' Must run after the boxes are cleared, since it refills both branch ends.
         cargarsucursal()
         Me.Fecha2.Text = Now.ToShortDateString
@@ -220,7 +220,7 @@ Partial Public Class RangoComprasIVA
     End Sub
 
     ''' <summary>
-    ''' Order matters here. Limpiar blanks Label12 and texto then sets its caption. Configuraciones
+    ''' Order matters here. Limpiar resets the filters and texto then sets the captions. Configuraciones
     ''' runs last so the saved colours and window state replace the designer defaults.
     ''' </summary>
     Private Sub _Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
