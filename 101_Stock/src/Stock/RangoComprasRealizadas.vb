@@ -35,14 +35,14 @@ Partial Public Class RangoComprasRealizadas
     End Sub
 
     ''' <summary>
-    ''' This handler is the only place that assigns Color1 and Color2, which Closing writes back as
-    ''' they stand.
+    ''' This handler is the only place that assigns Color1 and Color2. Closing writes back the
+    ''' pickers' current colours, named the same way.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         ' Repaints so the background gradient picks up the new colour.
         Me.Refresh()
         ' Color.Name gives the known name, such as "Red", for named colours and hex digits for
-        ' others. Configuraciones reads it back through Color.FromName.
+        ' others. Configuraciones reads it back through LeerColor, which accepts either form.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -98,10 +98,10 @@ Partial Public Class RangoComprasRealizadas
                     End If
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoDocumentosPendientesColor1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = LeerColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoDocumentosPendientesColor2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = LeerColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
@@ -109,6 +109,16 @@ Partial Public Class RangoComprasRealizadas
 
 
     End Sub
+    Private Function LeerColor(ByVal valor As String) As System.Drawing.Color
+        Dim leido As System.Drawing.Color = System.Drawing.Color.FromName(valor)
+        If Not leido.IsKnownColor Then
+            Try
+                leido = System.Drawing.Color.FromArgb(Convert.ToInt32(valor, 16))
+            Catch
+            End Try
+        End If
+        Return leido
+    End Function
     ''' <summary>
     ''' Writes the window state and the last picked colours back to ElriVo.xml, under the same file
     ''' rules as Configuraciones.
@@ -137,11 +147,11 @@ Partial Public Class RangoComprasRealizadas
                     End If
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoDocumentosPendientesColor1" Then
-                    nodo.Attributes.GetNamedItem("value").Value = Color1
+                    nodo.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoDocumentosPendientesColor2" Then
 
-                    nodo.Attributes.GetNamedItem("value").Value = Color2
+                    nodo.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
                 End If
 
             End If
@@ -1079,11 +1089,10 @@ Partial Public Class RangoComprasRealizadas
             condicionesCliente = condicionesCliente & " AND CL.NUMCLIENTE >= '" & EscaparComillas(TextBox3.Text) & "'"
         End If
 
-        ' The filter uses the Tag, which holds the internal code, not the typed number. Tag is set
-        ' by the * search or by txtEmpresaConvenio_Validated, so one of them must have run after
-        ' the last edit of the text.
-        If txtEmpresaConvenio.Text.Length > 0 Then
-            condicionesCliente = condicionesCliente & " AND CL.CODEMPRESACONV = " & txtEmpresaConvenio.Tag & " "
+        ' The filter uses the internal code, not the typed number. The code is looked up from the
+        ' current text here; a number that no company has gives 0, which matches none.
+        If txtEmpresaConvenio.Text.Trim.Length > 0 Then
+            condicionesCliente = condicionesCliente & " AND CL.CODEMPRESACONV = " & sentFuncion.Descripcion_Tabla("CODEMPRESACONV", "EMPRESACONVENIO", "NUMEMPRESACONV", txtEmpresaConvenio.Text, Principal.EmpCodigo) & " "
         End If
 
         If TextBox17.Text.Length > 0 And TextBox18.Text.Trim.Length > 0 Then
@@ -1124,10 +1133,14 @@ Partial Public Class RangoComprasRealizadas
         Dim infVista As VerInformes
         Dim infVerReporte As New VerInformes
 
-        ' Reloads the default currency and its rate when no base rate is set, so a cleared box is
-        ' refilled before the report reads TxtMonedaBase.
+        ' Reloads the rate of the chosen currency, or the default currency when none is chosen,
+        ' when no base rate is set.
         If CDbl(TxtMoneda1.TxtMonedaBase) = 0 Or TxtMoneda1.Text = "" Then
-            Call MonedaPredeterminada()
+            If TextBox7.Text.Trim.Length = 0 Then
+                Call MonedaPredeterminada()
+            Else
+                Call MonedaCotizacion()
+            End If
         End If
 
         pathE = s.AppPath(False)
