@@ -148,15 +148,14 @@ Partial Public Class RangoComprasSaldoFavor
             End If
         ElseIf RadioButton2.Checked Then
             If Fecha1.FechaCadena.Trim <> "" And Fecha2.FechaCadena.Trim <> "" Then
-                ' Style 103 renders the recording date as dd/mm/yyyy text, so this compares text
-                ' with the date string of each box.
-                condicion = condicion & " AND  CONVERT(VARCHAR,C.FECGRA,103) = '" & SinComillas(Fecha1.FechaCadena) & "' AND CONVERT(VARCHAR,C.FECGRA,103) <= '" & SinComillas(Fecha2.FechaCadena) & "' "
+                ' Style 103 reads the recording date and the date string of each box as dates.
+                condicion = condicion & " AND  CONVERT(DATETIME,CONVERT(VARCHAR,C.FECGRA,103),103) >= CONVERT(DATETIME,'" & SinComillas(Fecha1.FechaCadena) & "',103) AND CONVERT(DATETIME,CONVERT(VARCHAR,C.FECGRA,103),103) <= CONVERT(DATETIME,'" & SinComillas(Fecha2.FechaCadena) & "',103) "
             End If
-            If Fecha1.FechaCadena.Trim <> "" And Fecha2.FechaCadena.Trim <> "" Then
-                condicion = condicion & " AND  CONVERT(VARCHAR,C.FECGRA,103) = '" & SinComillas(Fecha1.FechaCadena) & "' AND CONVERT(VARCHAR,C.FECGRA,103) <= '" & SinComillas(Fecha2.FechaCadena) & "' "
+            If Fecha1.FechaCadena.Trim <> "" And Fecha2.FechaCadena.Trim = "" Then
+                condicion = condicion & " AND  CONVERT(DATETIME,CONVERT(VARCHAR,C.FECGRA,103),103) >= CONVERT(DATETIME,'" & SinComillas(Fecha1.FechaCadena) & "',103) "
             End If
-            If Fecha1.FechaCadena.Trim <> "" And Fecha2.FechaCadena.Trim <> "" Then
-                condicion = condicion & " AND  CONVERT(VARCHAR,C.FECGRA,103) = '" & SinComillas(Fecha1.FechaCadena) & "' AND CONVERT(VARCHAR,C.FECGRA,103) <= '" & SinComillas(Fecha2.FechaCadena) & "' "
+            If Fecha1.FechaCadena.Trim = "" And Fecha2.FechaCadena.Trim <> "" Then
+                condicion = condicion & " AND  CONVERT(DATETIME,CONVERT(VARCHAR,C.FECGRA,103),103) <= CONVERT(DATETIME,'" & SinComillas(Fecha2.FechaCadena) & "',103) "
             End If
 
 
@@ -239,7 +238,7 @@ Partial Public Class RangoComprasSaldoFavor
         If TextBox3.Text <> "" And TextBox4.Text <> "" Then
             If TextBox4.Text < TextBox3.Text Then
                 Mensaje("El Numero de Compra no puede ser Menor")
-                Fecha2.Focus()
+                TextBox4.Focus()
                 Return False
             End If
         End If
