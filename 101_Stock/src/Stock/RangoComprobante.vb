@@ -33,6 +33,7 @@ Partial Public Class RangoComprobante
     Dim existencia As Long = 0
     Dim costo As Long = 0
     Dim campo_clave_tablas As String
+    Dim busqueda_aceptada As Boolean = False
     Dim moneda_informe As Long = 0
     Dim fecha_ingreso As Boolean
     Dim ann As New Funcion.Sistema
@@ -274,7 +275,7 @@ Partial Public Class RangoComprobante
 #Region " Procedimientos y funciones del form "
     ''' <summary>
     ''' campo_clave_tablas changes only when the dialog returns OK. On cancel it keeps the previous
-    ''' key, which the caller still uses for its lookup.
+    ''' key, and busqueda_aceptada tells the caller to leave the box as it was.
     ''' </summary>
     Public Sub buscar_tabla(ByVal nombre_tabla As String, ByVal nombre_campo_descripcion As String, ByVal nombre_campo_codigo As String, ByVal nombre_campo_numcodigo As String, Optional ByVal ordenbusqueda As Long = 0)
         Dim objeto_busqueda As Buscar
@@ -287,6 +288,7 @@ Partial Public Class RangoComprobante
 
         objeto_busqueda.ShowDialog()
 
+        busqueda_aceptada = (objeto_busqueda.DialogResult = Windows.Forms.DialogResult.OK)
         If objeto_busqueda.DialogResult = Windows.Forms.DialogResult.OK Then
             Dim resultado_busqueda As parametros = objeto_busqueda.ResultadoBusqueda
             Me.campo_clave_tablas = resultado_busqueda.CodBuscar
@@ -305,6 +307,7 @@ Partial Public Class RangoComprobante
         If Tecla = 42 Then
             Dim dtsFabricacion As New System.Data.DataSet
             Me.buscar_tabla("SUCURSAL", "DESSUCURSAL", "CODSUCURSAL", "NUMSUCURSAL")
+            If Not busqueda_aceptada Then e.Handled = True : Exit Sub
             ' An existing binding on Text is removed first, because adding a second binding on the
             ' same property throws.
             TextBox1.DataBindings.Clear()
@@ -334,6 +337,7 @@ Partial Public Class RangoComprobante
         If Tecla = 42 Then
             Dim dtsFabricacion As New System.Data.DataSet
             Me.buscar_tabla("SUCURSAL", "DESSUCURSAL", "CODSUCURSAL", "NUMSUCURSAL")
+            If Not busqueda_aceptada Then e.Handled = True : Exit Sub
             TextBox2.DataBindings.Clear()
             dtsFabricacion.Dispose()
             dtsFabricacion.Clear()
@@ -357,6 +361,7 @@ Partial Public Class RangoComprobante
         If Tecla = 42 Then
             Dim dtsFabricacion As New System.Data.DataSet
             Me.buscar_tabla("TIPOCOMPROBANTE", "DESCOMPROBANTE", "CODCOMPROBANTE", "NUMTIPOCOMPRO")
+            If Not busqueda_aceptada Then e.Handled = True : Exit Sub
             TextBox7.DataBindings.Clear()
             dtsFabricacion.Dispose()
             dtsFabricacion.Clear()
@@ -380,6 +385,7 @@ Partial Public Class RangoComprobante
         If Tecla = 42 Then
             Dim dtsFabricacion As New System.Data.DataSet
             Me.buscar_tabla("TIPOCOMPROBANTE", "DESCOMPROBANTE", "CODCOMPROBANTE", "NUMTIPOCOMPRO")
+            If Not busqueda_aceptada Then e.Handled = True : Exit Sub
             TextBox8.DataBindings.Clear()
             dtsFabricacion.Dispose()
             dtsFabricacion.Clear()
@@ -525,6 +531,8 @@ Partial Public Class RangoComprobante
         crxMainReport.SetDataSource(Impfactura())
         crxMainReport.PrintOptions.PrinterName = printerName
         crxMainReport.PrintToPrinter(1, False, 0, 0)
+        crxMainReport.Close()
+        crxMainReport.Dispose()
     End Sub
 
 #End Region
