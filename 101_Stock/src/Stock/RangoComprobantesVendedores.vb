@@ -30,7 +30,7 @@ Partial Public Class RangoComprobantesVendedores
         ' Repaints so the gradient uses the new colour at once.
         Me.Refresh()
         ' Color.Name gives a name for known colours and a hex ARGB string for others. _Closing
-        ' saves these strings and Configuraciones reads them back with Color.FromName.
+        ' saves these strings and Configuraciones reads them back through LeerColor.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -77,14 +77,22 @@ Partial Public Class RangoComprobantesVendedores
                     End If
                 End If
                 If node.Attributes.GetNamedItem("key").Value = Name.ToString & "Color1" Then
-                    TopLeftColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = LeerColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If node.Attributes.GetNamedItem("key").Value = Name.ToString & "Color2" Then
-                    BottomRightColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = LeerColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
+
+    Private Function LeerColor(ByVal valor As String) As Color
+        Dim c As Color = Color.FromName(valor)
+        If c.IsKnownColor Then Return c
+        Dim argb As Integer
+        If Integer.TryParse(valor, System.Globalization.NumberStyles.HexNumber, System.Globalization.CultureInfo.InvariantCulture, argb) Then Return Color.FromArgb(argb)
+        Return c
+    End Function
 
     ''' <summary>
     ''' Updates only entries that already exist in ElriVo.xml, and never adds new ones. The whole
@@ -331,8 +339,8 @@ Partial Public Class RangoComprobantesVendedores
             KeyAscii = 0
         Else
             ' Inserts the slash before the pressed digit lands. For example, typing 0,1,0,3 gives
-            ' "01/03". Backspace is excluded so deleting past a slash does not put it back.
-            If KeyAscii <> 8 And (TextBox3.Text.Length = 2 Or TextBox3.Text.Length = 5) Then
+            ' "01/03". Only digits trigger it, so deleting past a slash does not put it back.
+            If Char.IsDigit(e.KeyChar) And (TextBox3.Text.Length = 2 Or TextBox3.Text.Length = 5) Then
                 TextBox3.AppendText("/")
             End If
             If KeyAscii = 13 Then TextBox4.Focus()
@@ -352,7 +360,7 @@ Partial Public Class RangoComprobantesVendedores
         If InStr(Cadena, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 And (TextBox4.Text.Length = 2 Or TextBox4.Text.Length = 5) Then
+            If Char.IsDigit(e.KeyChar) And (TextBox4.Text.Length = 2 Or TextBox4.Text.Length = 5) Then
                 TextBox4.AppendText("/")
             End If
             If KeyAscii = 13 Then TextBox11.Focus()
