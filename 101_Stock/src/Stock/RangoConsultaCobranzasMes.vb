@@ -23,11 +23,11 @@ Partial Public Class RangoConsultaCobranzasMes
     Dim Color1, Color2 As String
 
     ''' <summary>
-    ''' Only BottomRightColor's event is handled, but both names are read here. Color1 and Color2
-    ''' are filled only by this handler, and _Closing writes whatever they hold when the form
-    ''' closes.
+    ''' The events of both colour controls are handled, and both names are read here. Color1 and
+    ''' Color2 are filled by this handler and by Configuraciones, and _Closing writes whatever they
+    ''' hold when the form closes.
     ''' </summary>
-    Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles BottomRightColor.ColorChanged
+    Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
 
         ' Color.Name gives names such as "Control" for known colours, which Color.FromName in
@@ -110,9 +110,11 @@ Partial Public Class RangoConsultaCobranzasMes
 
                 If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
                     TopLeftColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    Color1 = TopLeftColor.Color.Name.ToString
                 End If
                 If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
                     BottomRightColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    Color2 = BottomRightColor.Color.Name.ToString
                 End If
 
                 'Fin del Codigo necesario para el manejo de cambio de colores del formulario
@@ -765,7 +767,7 @@ Partial Public Class RangoConsultaCobranzasMes
     Private Sub TextBox15_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox15.KeyDown
         Select Case e.KeyCode
             Case Windows.Forms.Keys.Up
-                Fecha2.Focus()
+                TextBox14.Focus()
                 e.Handled = True
             Case Windows.Forms.Keys.Down
                 TextBox8.Focus()
@@ -831,7 +833,7 @@ Partial Public Class RangoConsultaCobranzasMes
     Private Sub TextBox6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox6.KeyDown
         Select Case e.KeyCode
             Case Windows.Forms.Keys.Up
-                TextBox11.Focus()
+                TextBox12.Focus()
                 e.Handled = True
             Case Windows.Forms.Keys.Down
                 TextBox5.Focus()
