@@ -90,13 +90,13 @@ Partial Public Class RangoControlBonificacion
             End If
         ElseIf RadioButton2.Checked = True Then
             If Fecha1.FechaCadena.Trim <> "" And Fecha2.FechaCadena.Trim <> "" Then
-                condicion = condicion + " AND  CONVERT(VARCHAR,C.FECGRA,103) = '" & TextoSql(Fecha1.FechaCadena) & "' AND CONVERT(VARCHAR,C.FECGRA,103) <= '" & TextoSql(Fecha2.FechaCadena) & "' "
+                condicion = condicion + " AND  CONVERT(DATETIME,CONVERT(VARCHAR,C.FECGRA,103),103) >= CONVERT(DATETIME,'" & TextoSql(Fecha1.FechaCadena) & "',103) AND CONVERT(DATETIME,CONVERT(VARCHAR,C.FECGRA,103),103) <= CONVERT(DATETIME,'" & TextoSql(Fecha2.FechaCadena) & "',103) "
             End If
-            If Fecha1.FechaCadena.Trim <> "" And Fecha2.FechaCadena.Trim <> "" Then
-                condicion = condicion + " AND  CONVERT(VARCHAR,C.FECGRA,103) = '" & TextoSql(Fecha1.FechaCadena) & "' AND CONVERT(VARCHAR,C.FECGRA,103) <= '" & TextoSql(Fecha2.FechaCadena) & "' "
+            If Fecha1.FechaCadena.Trim <> "" And Fecha2.FechaCadena.Trim = "" Then
+                condicion = condicion + " AND  CONVERT(DATETIME,CONVERT(VARCHAR,C.FECGRA,103),103) >= CONVERT(DATETIME,'" & TextoSql(Fecha1.FechaCadena) & "',103) "
             End If
-            If Fecha1.FechaCadena.Trim <> "" And Fecha2.FechaCadena.Trim <> "" Then
-                condicion = condicion + " AND  CONVERT(VARCHAR,C.FECGRA,103) = '" & TextoSql(Fecha1.FechaCadena) & "' AND CONVERT(VARCHAR,C.FECGRA,103) <= '" & TextoSql(Fecha2.FechaCadena) & "' "
+            If Fecha1.FechaCadena.Trim = "" And Fecha2.FechaCadena.Trim <> "" Then
+                condicion = condicion + " AND  CONVERT(DATETIME,CONVERT(VARCHAR,C.FECGRA,103),103) <= CONVERT(DATETIME,'" & TextoSql(Fecha2.FechaCadena) & "',103) "
             End If
         End If
 
@@ -137,14 +137,14 @@ Partial Public Class RangoControlBonificacion
         If TextBox3.Text <> "" And TextBox4.Text <> "" Then
             If TextBox4.Text < TextBox3.Text Then
                 Mensaje("El Numero de Compra no puede ser Menor")
-                Fecha2.Focus()
+                TextBox4.Focus()
                 Return False
             End If
         End If
         If TextBox1.Text.Trim <> "" And TextBox2.Text.Trim <> "" Then
             If TextBox2.Text < TextBox1.Text Then
                 Mensaje("El Proveedor Numero no puede ser menor al Desde")
-                Fecha2.Focus()
+                TextBox2.Focus()
                 Return False
             End If
         End If
@@ -343,8 +343,8 @@ Partial Public Class RangoControlBonificacion
             If Campo_clave_tablas <> 0 Then
                 TextBox4.Tag = Campo_clave_tablas
                 TextBox4.Text = Campo_numero_tablas
-                Fecha1.Text = sentfuncion.Descripcion_Tabla("CONVERT(VARCHAR,FECHACOMPRA,103)", "COMPRAS", "CODCOMPRA", CType(TextBox3.Tag, String), EmpCodigo)
-                Fecha2.Text = sentfuncion.Descripcion_Tabla("CONVERT(VARCHAR,FECHACOMPRA,103)", "COMPRAS", "CODCOMPRA", CType(TextBox3.Tag, String), EmpCodigo)
+                Fecha1.Text = sentfuncion.Descripcion_Tabla("CONVERT(VARCHAR,FECHACOMPRA,103)", "COMPRAS", "CODCOMPRA", CType(TextBox4.Tag, String), EmpCodigo)
+                Fecha2.Text = sentfuncion.Descripcion_Tabla("CONVERT(VARCHAR,FECHACOMPRA,103)", "COMPRAS", "CODCOMPRA", CType(TextBox4.Tag, String), EmpCodigo)
             End If
             keyascii = 0
         End If
