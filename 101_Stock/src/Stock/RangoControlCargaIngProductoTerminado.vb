@@ -72,14 +72,23 @@ Partial Public Class RangoControlCargaIngProductoTerminado
                 End If
                 If rowconfig.Attributes.GetNamedItem("key").Value = "RangoControlCargaOrdenProduccionColor1" Then
                     ' Color.FromName does not throw on an unknown name.
-                    Me.TopLeftColor.Color = Color.FromName(rowconfig.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = ColorDesdeNombre(rowconfig.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If rowconfig.Attributes.GetNamedItem("key").Value = "RangoControlCargaOrdenProduccionColor2" Then
-                    Me.BottomRightColor.Color = Color.FromName(rowconfig.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = ColorDesdeNombre(rowconfig.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
+
+    Private Function ColorDesdeNombre(ByVal nombre As String) As Color
+        Dim c As Color = Color.FromName(nombre)
+        Dim argb As Integer
+        If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, System.Globalization.NumberStyles.HexNumber, System.Globalization.CultureInfo.InvariantCulture, argb) Then
+            Return Color.FromArgb(argb)
+        End If
+        Return c
+    End Function
 
     Private Sub RangoControlCargaOrdenProduccion_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' The gradient is sized to ClientRectangle, so every resize needs a full repaint.
@@ -523,7 +532,7 @@ Partial Public Class RangoControlCargaIngProductoTerminado
             ' Adds the separator as the third and sixth character, so after typing "12" the next
             ' digit lands as "12/3". MaxLength 10 leaves room for two-digit day and month and a
             ' four-digit year.
-            If Tecla <> 8 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then TextBox15.AppendText("/")
+            If Tecla <> 8 And Tecla <> 13 And Tecla <> 47 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then TextBox15.AppendText("/")
             If Tecla = 13 Then
                 TextBox16.Focus()
             End If
@@ -548,7 +557,7 @@ Partial Public Class RangoControlCargaIngProductoTerminado
         If InStr(Letras, Chr(Tecla)) = 0 Then
             Tecla = 0
         Else
-            If Tecla <> 8 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then TextBox16.AppendText("/")
+            If Tecla <> 8 And Tecla <> 13 And Tecla <> 47 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then TextBox16.AppendText("/")
             If Tecla = 13 Then
                 TextBox5.Focus()
             End If
@@ -762,15 +771,15 @@ Partial Public Class RangoControlCargaIngProductoTerminado
                 condiciones = condiciones & "AND P.NUMPROVEEDOR <= '" & ValorSQL(TextBox4.Text.Trim) & "' "
             End If
             ' By this point Validaciones has rewritten the dates through CDate in the local short
-            ' date format. BETWEEN includes both ends.
+            ' date format; they are sent as yyyyMMdd. BETWEEN includes both ends.
             If TextBox15.Text.Trim.Length <> 0 And TextBox16.Text.Trim.Length <> 0 Then
-                condiciones = condiciones & "AND OP.FECHACOMPROBANTE BETWEEN CAST('" & TextBox15.Text.Trim & "' AS DATETIME) AND CAST('" & TextBox16.Text.Trim & "' AS DATETIME) "
+                condiciones = condiciones & "AND OP.FECHACOMPROBANTE BETWEEN CAST('" & CDate(TextBox15.Text.Trim).ToString("yyyyMMdd") & "' AS DATETIME) AND CAST('" & CDate(TextBox16.Text.Trim).ToString("yyyyMMdd") & "' AS DATETIME) "
             End If
             If TextBox15.Text.Trim.Length <> 0 And TextBox16.Text.Trim.Length = 0 Then
-                condiciones = condiciones & "AND OP.FECHACOMPROBANTE >= CAST('" & TextBox15.Text.Trim & "'AS DATETIME) "
+                condiciones = condiciones & "AND OP.FECHACOMPROBANTE >= CAST('" & CDate(TextBox15.Text.Trim).ToString("yyyyMMdd") & "'AS DATETIME) "
             End If
             If TextBox15.Text.Trim.Length = 0 And TextBox16.Text.Trim.Length <> 0 Then
-                condiciones = condiciones & "AND OP.FECHACOMPROBANTE <= CAST('" & TextBox16.Text.Trim & "' AS DATETIME) "
+                condiciones = condiciones & "AND OP.FECHACOMPROBANTE <= CAST('" & CDate(TextBox16.Text.Trim).ToString("yyyyMMdd") & "' AS DATETIME) "
             End If
         End If
     End Sub
@@ -919,6 +928,7 @@ Partial Public Class RangoControlCargaIngProductoTerminado
         If TextBox16.Text.Trim.Length <> 0 Then
             Try
                 TextBox16.Text = CDate(TextBox16.Text)
+                MonedaCotizacion()
                 If TextBox15.Text.Trim.Length <> 0 Then
                     If CDate(TextBox15.Text) > CDate(TextBox16.Text) Then
                         Mensaje("La fecha Hasta debe ser mayor")
@@ -933,6 +943,7 @@ Partial Public Class RangoControlCargaIngProductoTerminado
             ' An empty "hasta" date is refilled with today, so this bound is never blank once the
             ' box is left. The "desde" date may stay empty.
             TextBox16.Text = Now.ToShortDateString
+            MonedaCotizacion()
         End If
 
     End Sub
