@@ -799,10 +799,9 @@ Partial Public Class RangoControlCargaOrdenProduccion
         If TextBox1.Text.Trim.Length = 0 And TextBox2.Text.Trim.Length = 0 Then
         Else
             If TextBox1.Text.Trim.Length <> 0 And TextBox2.Text.Trim.Length <> 0 Then
-                ' Branch, voucher type and order number ranges are compared as text, not as
-                ' numbers. A from of "9" with a to of "10" is rejected because "9" sorts after
-                ' "10". Suppliers below use Val instead.
-                If TextBox1.Text > TextBox2.Text Then
+                ' Branch, voucher type and order number ranges are compared with Val, as
+                ' suppliers are below, so a from of "9" with a to of "10" passes.
+                If Val(TextBox1.Text) > Val(TextBox2.Text) Then
                     Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                     TextBox2.Focus()
                     Return False
@@ -812,7 +811,7 @@ Partial Public Class RangoControlCargaOrdenProduccion
         If TextBox7.Text.Trim.Length = 0 And TextBox8.Text.Trim.Length = 0 Then
         Else
             If TextBox7.Text.Trim.Length <> 0 And TextBox8.Text.Trim.Length <> 0 Then
-                If TextBox7.Text > TextBox8.Text Then
+                If Val(TextBox7.Text) > Val(TextBox8.Text) Then
                     Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                     TextBox8.Focus()
                     Return False
@@ -822,7 +821,7 @@ Partial Public Class RangoControlCargaOrdenProduccion
         If TextBox11.Text.Trim.Length = 0 And TextBox12.Text.Trim.Length = 0 Then
         Else
             If TextBox11.Text.Trim.Length <> 0 And TextBox12.Text.Trim.Length <> 0 Then
-                If TextBox11.Text > TextBox12.Text Then
+                If Val(TextBox11.Text) > Val(TextBox12.Text) Then
                     Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                     TextBox12.Focus()
                     Return False
