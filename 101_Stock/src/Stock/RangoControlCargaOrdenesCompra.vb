@@ -575,7 +575,7 @@ Partial Public Class RangoControlCargaOrdenesCompra
             ' Comparison binds tighter than Not, so this reads as "not Backspace, and the length
             ' is 2 or 5". The slash is added before the typed character lands, so typing eight
             ' digits gives the dd/mm/yyyy shape that fills MaxLength 10.
-            If Not keyAscii = 8 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then _
+            If Not keyAscii = 8 And Not keyAscii = 47 And Not keyAscii = 13 And Not TextBox15.Text.EndsWith("/") And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then _
                 TextBox15.AppendText("/")
             If keyAscii = 13 Then
                 TextBox16.Focus()
@@ -598,7 +598,7 @@ Partial Public Class RangoControlCargaOrdenesCompra
         If (InStr(parte, Chr(keyAscii), CompareMethod.Text) = 0) Then
             keyAscii = 0
         Else
-            If Not keyAscii = 8 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then _
+            If Not keyAscii = 8 And Not keyAscii = 47 And Not keyAscii = 13 And Not TextBox16.Text.EndsWith("/") And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then _
                 TextBox16.AppendText("/")
 
             If keyAscii = 13 Then
@@ -893,7 +893,7 @@ Partial Public Class RangoControlCargaOrdenesCompra
         End Select
 
         ' CheckBox1 is disabled while NINGUNO is selected; see ComboBox1_SelectedIndexChanged.
-        If Me.CheckBox1.Checked = True Then
+        If Me.CheckBox1.Checked = True And orden <> "" Then
             orden = orden + " DESC "
         End If
     End Sub
