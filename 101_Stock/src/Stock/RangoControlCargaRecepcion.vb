@@ -75,10 +75,10 @@ PaintEventArgs)
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If nodos.Attributes.GetNamedItem("key").Value = "OrdenCompraColor1" Then
+                If nodos.Attributes.GetNamedItem("key").Value = "FacturaVentaColor1" Then
                     TopLeftColor.Color = Color.FromName(nodos.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If nodos.Attributes.GetNamedItem("key").Value = "OrdenCompraColor2" Then
+                If nodos.Attributes.GetNamedItem("key").Value = "FacturaVentaColor2" Then
                     BottomRightColor.Color = Color.FromName(nodos.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
