@@ -232,7 +232,7 @@ Partial Public Class RangoControlProdComponentes
 
     ''' <summary>
     ''' Both pickers share this handler. The colours are kept as Color.Name strings so that the
-    ''' closing handler can save them and Configuraciones can rebuild them with Color.FromName.
+    ''' closing handler can save them and Configuraciones can rebuild them by name or from hex ARGB.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TopLeftColor.ColorChanged, _
     BottomRightColor.ColorChanged
@@ -304,14 +304,23 @@ Partial Public Class RangoControlProdComponentes
                     End If
                 End If
                 If child.Attributes.GetNamedItem("key").Value = "RangoControlProdComponentesColor1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(child.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = ColorDesdeValor(child.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If child.Attributes.GetNamedItem("key").Value = "RangoControlProdComponentesColor2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(child.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = ColorDesdeValor(child.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
+
+    Private Function ColorDesdeValor(ByVal valor As String) As System.Drawing.Color
+        Dim c As System.Drawing.Color = System.Drawing.Color.FromName(valor)
+        Dim argb As Integer
+        If Not c.IsKnownColor AndAlso Integer.TryParse(valor, System.Globalization.NumberStyles.HexNumber, System.Globalization.CultureInfo.InvariantCulture, argb) Then
+            c = System.Drawing.Color.FromArgb(argb)
+        End If
+        Return c
+    End Function
 
 
     ''' <summary>
