@@ -501,7 +501,7 @@ Partial Public Class RangoDeposito
         End If
 
         If KeyAscii = 42 Then
-            Mensaje(Fecha1.Mensaje, Nothing)
+            Mensaje(Fecha2.Mensaje, Nothing)
         End If
     End Sub
 
@@ -511,7 +511,7 @@ Partial Public Class RangoDeposito
         Select Case e.KeyCode
 
             Case Keys.Up
-                Fecha2.Focus()
+                Fecha4.Focus()
                 e.Handled = True
 
             Case Keys.Down
@@ -878,7 +878,7 @@ Partial Public Class RangoDeposito
         End If
 
         If KeyAscii = 42 Then
-            Mensaje(Fecha1.Mensaje, Nothing)
+            Mensaje(Fecha3.Mensaje, Nothing)
         End If
     End Sub
 
@@ -890,7 +890,7 @@ Partial Public Class RangoDeposito
         End If
 
         If KeyAscii = 42 Then
-            Mensaje(Fecha1.Mensaje, Nothing)
+            Mensaje(Fecha4.Mensaje, Nothing)
         End If
     End Sub
     Private Sub Fecha4_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Fecha4.KeyDown
