@@ -1485,6 +1485,8 @@ Partial Public Class RangoDocumentosPendientes
             If sentFuncion.Validar_Tabla_cod_string("NUMEMPRESACONV", "EMPRESACONVENIO", "NUMEMPRESACONV", txtEmpresaConvenio.Text, EmpCodigo) = False Then
                 lblEmpresaConvenio.Text = ""
                 Mensaje("Empresa no esta definida")
+                txtEmpresaConvenio.Text = ""
+                txtEmpresaConvenio.Tag = Nothing
                 Exit Sub
             Else
                 lblEmpresaConvenio.Text = sentFuncion.Descripcion_Tabla("DESEMPRESACONV", "EMPRESACONVENIO", "NUMEMPRESACONV", txtEmpresaConvenio.Text, EmpCodigo)
