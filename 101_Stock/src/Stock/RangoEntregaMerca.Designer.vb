@@ -578,7 +578,7 @@ Partial Class RangoEntregaMerca
         Me.TextBox13.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
         Me.TextBox13.Cursor = System.Windows.Forms.Cursors.IBeam
         Me.TextBox13.Location = New System.Drawing.Point(176, 376)
-        Me.TextBox13.MaxLength = 5
+        Me.TextBox13.MaxLength = 10
         Me.TextBox13.Name = "TextBox13"
         Me.TextBox13.Size = New System.Drawing.Size(88, 20)
         Me.TextBox13.TabIndex = 9
