@@ -582,6 +582,7 @@ Partial Public Class RangoEntregaMerca
             If key = 42 Then
 
                 TextBox2.Text = funFecha()
+                key = 0
 
             End If
         End If
