@@ -334,6 +334,11 @@ Partial Public Class RangoEntregaMercaDup
         Return valor.Trim.Replace("'", "''")
     End Function
 
+    Private Function DesdeMayorQueHasta(ByVal desde As String, ByVal hasta As String) As Boolean
+        If IsNumeric(desde) And IsNumeric(hasta) Then Return Val(desde) > Val(hasta)
+        Return desde > hasta
+    End Function
+
     Private Sub ArmarCondicion()
         condiciones = ""
         If CheckBox3.Checked = False Then
@@ -472,7 +477,7 @@ Partial Public Class RangoEntregaMercaDup
         Dim Cfechas As Object
         Cfechas = "/0123456789" & Chr(8) & Chr(13) & Chr(42)
         If InStr(Cfechas, Chr(keyAscii), CompareMethod.Text) = 0 Then keyAscii = 0
-        If keyAscii <> 8 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then TextBox13.AppendText("/")
+        If keyAscii <> 0 And keyAscii <> 8 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then TextBox13.AppendText("/")
         If keyAscii = 13 Then TextBox17.Focus()
         If keyAscii = 42 Then TextBox13.Text = funFecha()
         If keyAscii = 0 Then e.Handled = True
@@ -858,13 +863,15 @@ Partial Public Class RangoEntregaMercaDup
             ' the NUMCODIGO column of the row DsRecorrerTabla returns for the chosen key. Clearing
             ' first keeps only one binding on Text.
             buscar_tabla("RUBROCLIENTE", "DESRUBROCLIENTE", "CODRUBROCLIENTE", "NUMRUBROCLIENTE", 1)
-            TextBox20.DataBindings.Clear()
-            ds.Dispose() : ds.Clear()
-            ds = sentFuncion.DsRecorrerTabla("NUMRUBROCLIENTE", "RUBROCLIENTE", "CODRUBROCLIENTE", Campo_clave_tablas, EmpCodigo)
-            TextBox20.DataBindings.Add(New Binding("Text", ds, "Table.NUMCODIGO"))
-            Label41.Text = sentFuncion.Descripcion_Tabla("DESRUBROCLIENTE", "RUBROCLIENTE", "CODRUBROCLIENTE", Campo_clave_tablas, EmpCodigo, True)
-            ' "0" from Descripcion_Tabla means not found, so the label shows nothing.
-            If Label41.Text = "0" Then Label41.Text = ""
+            If Not Campo_clave_tablas = 0 Then
+                TextBox20.DataBindings.Clear()
+                ds.Dispose() : ds.Clear()
+                ds = sentFuncion.DsRecorrerTabla("NUMRUBROCLIENTE", "RUBROCLIENTE", "CODRUBROCLIENTE", Campo_clave_tablas, EmpCodigo)
+                TextBox20.DataBindings.Add(New Binding("Text", ds, "Table.NUMCODIGO"))
+                Label41.Text = sentFuncion.Descripcion_Tabla("DESRUBROCLIENTE", "RUBROCLIENTE", "CODRUBROCLIENTE", Campo_clave_tablas, EmpCodigo, True)
+                ' "0" from Descripcion_Tabla means not found, so the label shows nothing.
+                If Label41.Text = "0" Then Label41.Text = ""
+            End If
             e.Handled = True
         End If
         If keyAscii = 0 Then e.Handled = True
@@ -878,12 +885,14 @@ Partial Public Class RangoEntregaMercaDup
         If keyAscii = 42 Then
             ds = New DataSet
             buscar_tabla("RUBROCLIENTE", "DESRUBROCLIENTE", "CODRUBROCLIENTE", "NUMRUBROCLIENTE", 1)
-            TextBox21.DataBindings.Clear()
-            ds.Dispose() : ds.Clear()
-            ds = sentFuncion.DsRecorrerTabla("NUMRUBROCLIENTE", "RUBROCLIENTE", "CODRUBROCLIENTE", Campo_clave_tablas, EmpCodigo)
-            TextBox21.DataBindings.Add(New Binding("Text", ds, "Table.NUMCODIGO"))
-            Label42.Text = sentFuncion.Descripcion_Tabla("DESRUBROCLIENTE", "RUBROCLIENTE", "CODRUBROCLIENTE", Campo_clave_tablas, EmpCodigo, True)
-            If Label42.Text = "0" Then Label42.Text = ""
+            If Not Campo_clave_tablas = 0 Then
+                TextBox21.DataBindings.Clear()
+                ds.Dispose() : ds.Clear()
+                ds = sentFuncion.DsRecorrerTabla("NUMRUBROCLIENTE", "RUBROCLIENTE", "CODRUBROCLIENTE", Campo_clave_tablas, EmpCodigo)
+                TextBox21.DataBindings.Add(New Binding("Text", ds, "Table.NUMCODIGO"))
+                Label42.Text = sentFuncion.Descripcion_Tabla("DESRUBROCLIENTE", "RUBROCLIENTE", "CODRUBROCLIENTE", Campo_clave_tablas, EmpCodigo, True)
+                If Label42.Text = "0" Then Label42.Text = ""
+            End If
             e.Handled = True
         End If
         If keyAscii = 0 Then e.Handled = True
@@ -1068,33 +1077,33 @@ Partial Public Class RangoEntregaMercaDup
     ''' </summary>
     Function Validaciones() As Boolean
         If TextBox1.Text.Trim.Length > 0 And TextBox14.Text.Trim.Length > 0 Then
-            ' Codes compare as strings, and case is ignored under Option Compare Text. As text "9"
-            ' is greater than "10", so that pair is rejected.
-            If TextBox1.Text > TextBox14.Text Then
+            ' Numeric codes compare as numbers, others as strings, and case is ignored under
+            ' Option Compare Text. So "9" to "10" is accepted.
+            If DesdeMayorQueHasta(TextBox1.Text, TextBox14.Text) Then
                 Mensaje("El Hasta no puede ser menor que Desde. Verifique!!!")
                 Return False
             End If
         End If
         If TextBox7.Text.Trim.Length > 0 And TextBox10.Text.Trim.Length > 0 Then
-            If TextBox7.Text > TextBox10.Text Then
+            If DesdeMayorQueHasta(TextBox7.Text, TextBox10.Text) Then
                 Mensaje("El Hasta no puede ser menor que Desde. Verifique!!!")
                 Return False
             End If
         End If
         If TextBox6.Text.Trim.Length > 0 And TextBox5.Text.Trim.Length > 0 Then
-            If TextBox6.Text > TextBox5.Text Then
+            If DesdeMayorQueHasta(TextBox6.Text, TextBox5.Text) Then
                 Mensaje("El Hasta no puede ser menor que Desde. Verifique!!!")
                 Return False
             End If
         End If
         If TextBox3.Text.Trim.Length > 0 And TextBox12.Text.Trim.Length > 0 Then
-            If TextBox3.Text > TextBox12.Text Then
+            If DesdeMayorQueHasta(TextBox3.Text, TextBox12.Text) Then
                 Mensaje("El Hasta no puede ser menor que Desde. Verifique!!!")
                 Return False
             End If
         End If
         If TextBox4.Text.Trim.Length > 0 And TextBox11.Text.Trim.Length > 0 Then
-            If TextBox4.Text > TextBox11.Text Then
+            If DesdeMayorQueHasta(TextBox4.Text, TextBox11.Text) Then
                 Mensaje("El Hasta no puede ser menor que Desde. Verifique!!!")
                 Return False
             End If
@@ -1111,8 +1120,8 @@ Partial Public Class RangoEntregaMercaDup
                 Return False
             End If
         End If
-        ' Only the segment pair compares as numbers when both are numeric. 9 to 10 passes here,
-        ' while the other pairs compare the same values as text.
+        ' The segment pair compares as numbers when both are numeric, so 9 to 10 passes here.
+        ' Tipo comprobante and nro comprobante still compare as text.
         If TextBox20.Text.Trim.Length <> 0 And TextBox21.Text.Trim.Length <> 0 Then
             If IsNumeric(TextBox20.Text) And IsNumeric(TextBox21.Text) Then
                 If Val(TextBox20.Text) > Val(TextBox21.Text) Then
@@ -1128,8 +1137,12 @@ Partial Public Class RangoEntregaMercaDup
                 End If
             End If
         End If
-        ' At this point both date boxes must hold text CDate can read; otherwise CDate raises.
+        ' Dates CDate cannot read show a message and stop here.
         If TextBox2.Text.Trim.Length > 0 And TextBox13.Text.Trim.Length > 0 Then
+            If Not IsDate(TextBox2.Text) Or Not IsDate(TextBox13.Text) Then
+                Mensaje("Por favor ingrese una fecha válida")
+                Return False
+            End If
             If CDate(TextBox2.Text) > CDate(TextBox13.Text) Then
                 Mensaje("El Hasta no puede ser menor que Desde. Verifique!!!")
                 Return False
