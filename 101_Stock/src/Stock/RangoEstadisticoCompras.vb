@@ -40,7 +40,7 @@ Partial Public Class RangoEstadisticoCompras
         Me.Refresh()
 
         ' The names are kept so Closing can write them to ElriVo.xml and Configuraciones can
-        ' rebuild them with Color.FromName.
+        ' rebuild them from the stored name.
         Color1 = Me.TopLeftColor.Color.Name.ToString
         Color2 = Me.BottomRightColor.Color.Name.ToString
 
@@ -110,14 +110,27 @@ Partial Public Class RangoEstadisticoCompras
                 If oNod.Attributes.GetNamedItem("key").Value = "RangoEstadisticoComprasColor1" Then
                     ' Setting the picker raises ColorChanged, which repaints the form and fills
                     ' Color1 and Color2 from the restored colours.
-                    Me.TopLeftColor.Color = Color.FromName(oNod.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = ColorDesdeNombre(oNod.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If oNod.Attributes.GetNamedItem("key").Value = "RangoEstadisticoComprasColor2" Then
-                    Me.BottomRightColor.Color = Color.FromName(oNod.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = ColorDesdeNombre(oNod.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
+
+    ''' <summary>
+    ''' Rebuilds a colour from its stored name. A colour without a known name is stored as its
+    ''' hexadecimal ARGB value.
+    ''' </summary>
+    Private Function ColorDesdeNombre(ByVal nombre As String) As Color
+        Dim argb As Integer
+        Dim c As Color = Color.FromName(nombre)
+        If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
+            c = Color.FromArgb(argb)
+        End If
+        Return c
+    End Function
 
     ''' <summary>
     ''' Writes the same three keys back into ElriVo.xml. Only existing "add" nodes are updated, so
@@ -319,11 +332,10 @@ Partial Public Class RangoEstadisticoCompras
             Finally
                 ' The reader is closed before the connection is handed back to Cerrar.
                 drEstado.Close()
-                x.Cerrar(cn)
             End Try
 
         Finally
-
+            x.Cerrar(cn)
         End Try
     End Sub
 
@@ -1000,7 +1012,7 @@ Partial Public Class RangoEstadisticoCompras
             If TextBox5.Text.Trim.Length > 0 And TextBox6.Text.Trim.Length = 0 Then
                 condiciones = condiciones & "AND CO.NUMCOLOR >='" & TextBox5.Text.Trim.Replace("'", "''") & "' "
             End If
-            If TextBox5.Text.Trim.Length = 0 And TextBox6.Text.Length > 0 Then
+            If TextBox5.Text.Trim.Length = 0 And TextBox6.Text.Trim.Length > 0 Then
                 condiciones = condiciones & "AND CO.NUMCOLOR <='" & TextBox6.Text.Trim.Replace("'", "''") & "' "
             End If
 
@@ -1264,9 +1276,8 @@ Partial Public Class RangoEstadisticoCompras
                         Mensaje("La fecha Hasta debe ser mayor")
                         TextBox16.Text = ""
                         TextBox16.Focus()
-                    End If
-                    ' Compares the last four characters of each date as the year.
-                    If Funcion.Cadenas.Derecha(TextBox15.Text, 4) <> Funcion.Cadenas.Derecha(TextBox16.Text, 4) Then
+                        ' Compares the last four characters of each date as the year.
+                    ElseIf Funcion.Cadenas.Derecha(TextBox15.Text, 4) <> Funcion.Cadenas.Derecha(TextBox16.Text, 4) Then
                         Mensaje("La Fecha Hasta debe estar dentro del mismo año")
                         TextBox16.Text = ""
                         TextBox16.Focus()
