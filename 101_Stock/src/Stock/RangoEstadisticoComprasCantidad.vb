@@ -99,15 +99,24 @@ Partial Public Class RangoEstadisticoComprasCantidad
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoEstadisticoComprasCantidadColor1" Then
                     ' The stored text is whatever ColorChanged saved from Color.Name, read back
-                    ' through Color.FromName.
-                    TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    ' through Color.FromName, or parsed as hex ARGB when it is not a known name.
+                    TopLeftColor.Color = LeerColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoEstadisticoComprasCantidadColor2" Then
-                    BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = LeerColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
+
+    Private Function LeerColor(ByVal valor As String) As Color
+        Dim c As Color = Color.FromName(valor)
+        Dim argb As Integer
+        If Not c.IsKnownColor AndAlso Integer.TryParse(valor, System.Globalization.NumberStyles.HexNumber, Nothing, argb) Then
+            c = Color.FromArgb(argb)
+        End If
+        Return c
+    End Function
     ''' <summary>
     ''' Rewrites the same file on every close. Only add nodes whose key already exists are updated;
     ''' no node is created, so a key missing from the file is never persisted.
@@ -317,7 +326,10 @@ Partial Public Class RangoEstadisticoComprasCantidad
             Label3.DataBindings.Add(New Binding("Text", dsMoneda, "Table.DESMONEDA"))
             Me.TextBox17.DataBindings.Add(New Binding("Text", dsMoneda, "Table.NUMMONEDA"))
             Me.TextBox17.DataBindings.Add(New Binding("Tag", dsMoneda, "Table.CODMONEDA"))
-            DecimalMoneda()
+            Try
+                DecimalMoneda()
+            Catch
+            End Try
             MonedaCotizacion()
         Catch
 
@@ -373,12 +385,13 @@ Partial Public Class RangoEstadisticoComprasCantidad
                 End While
 
             Catch ex As Exception
+                MsgBox("Error" & vbCrLf & ex.Message)
             Finally
                 dr.Close()
-                ObjCOnection.Close()
-                bd.Cerrar(ObjCOnection)
             End Try
         Finally
+            ObjCOnection.Close()
+            bd.Cerrar(ObjCOnection)
         End Try
     End Sub
 
@@ -1115,43 +1128,42 @@ Partial Public Class RangoEstadisticoComprasCantidad
 
 
     ''' <summary>
-    ''' Range checks reject only when Desde is greater than Hasta. Sucursal, código, familia, línea
-    ''' and rubro are compared as strings, so Desde "10" against Hasta "9" passes, because "1" sorts
-    ''' before "9". Color and talle compare with Val when both sides are numeric, so the same pair
-    ''' is rejected there. The function stops at the first failure, shows the message and puts focus
+    ''' Range checks reject only when Desde is greater than Hasta. Every range compares with Val
+    ''' when both sides are numeric and as strings otherwise, so Desde "10" against Hasta "9" is
+    ''' rejected. The function stops at the first failure, shows the message and puts focus
     ''' on the box to correct.
     ''' </summary>
     Public Function Validaciones() As Boolean
         If TextBox1.Text.Trim.Length <> 0 And TextBox2.Text.Trim.Length <> 0 Then
-            If TextBox1.Text > TextBox2.Text Then
+            If DesdeMayor(TextBox1.Text, TextBox2.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox2.Focus()
                 Return False
             End If
         End If
         If TextBox3.Text.Trim.Length <> 0 And TextBox4.Text.Trim.Length <> 0 Then
-            If TextBox3.Text > TextBox4.Text Then
+            If DesdeMayor(TextBox3.Text, TextBox4.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox4.Focus()
                 Return False
             End If
         End If
         If TextBox7.Text.Trim.Length <> 0 And TextBox8.Text.Trim.Length <> 0 Then
-            If TextBox7.Text > TextBox8.Text Then
+            If DesdeMayor(TextBox7.Text, TextBox8.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox8.Focus()
                 Return False
             End If
         End If
         If TextBox9.Text.Trim.Length <> 0 And TextBox10.Text.Trim.Length <> 0 Then
-            If TextBox9.Text > TextBox10.Text Then
+            If DesdeMayor(TextBox9.Text, TextBox10.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox10.Focus()
                 Return False
             End If
         End If
         If TextBox11.Text.Trim.Length <> 0 And TextBox12.Text.Trim.Length <> 0 Then
-            If TextBox11.Text > TextBox12.Text Then
+            If DesdeMayor(TextBox11.Text, TextBox12.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox12.Focus()
                 Return False
@@ -1225,6 +1237,11 @@ Partial Public Class RangoEstadisticoComprasCantidad
 
         Return True
 
+    End Function
+
+    Private Function DesdeMayor(ByVal desde As String, ByVal hasta As String) As Boolean
+        If IsNumeric(desde) And IsNumeric(hasta) Then Return Val(desde) > Val(hasta)
+        Return desde > hasta
     End Function
 
 
@@ -1371,10 +1388,9 @@ Partial Public Class RangoEstadisticoComprasCantidad
                         Mensaje("La fecha Hasta debe ser mayor")
                         TextBox16.Text = ""
                         TextBox16.Focus()
-                    End If
-                    ' Derecha(..., 4) is compared on both texts to keep Desde and Hasta in one
-                    ' year.
-                    If Derecha(TextBox15.Text, 4) <> Derecha(TextBox16.Text, 4) Then
+                        ' Derecha(..., 4) is compared on both texts to keep Desde and Hasta in one
+                        ' year.
+                    ElseIf Derecha(TextBox15.Text, 4) <> Derecha(TextBox16.Text, 4) Then
                         Mensaje("La Fecha Hasta debe estar dentro del mismo año")
                         TextBox16.Text = ""
                         TextBox16.Focus()
