@@ -840,7 +840,7 @@ Partial Public Class RangoEstadisticoSucursalImporte
         End If
         If tecla2 = 42 Then
             Dim ds As New DataSet
-            buscar_tabla("CLIENTES", "RTRIM(APELLIDO)+', '+RTRIM(NOMBRE)", "CODCLIENTE", "NUMCLIENTE", 2)
+            buscar_tabla("CLIENTES", "RTRIM(APELLIDO)+', '+RTRIM(NOMBRE)", "CODCLIENTE", "NUMCLIENTE", "", 2)
             TextBox6.DataBindings.Clear()
             ds.Dispose()
             ds.Clear()
@@ -866,7 +866,7 @@ Partial Public Class RangoEstadisticoSucursalImporte
         End If
         If tecla2 = 42 Then
             Dim ds As New DataSet
-            buscar_tabla("CLIENTES", "RTRIM(APELLIDO)+', '+RTRIM(NOMBRE)", "CODCLIENTE", "NUMCLIENTE", 2)
+            buscar_tabla("CLIENTES", "RTRIM(APELLIDO)+', '+RTRIM(NOMBRE)", "CODCLIENTE", "NUMCLIENTE", "", 2)
             TextBox5.DataBindings.Clear()
             ds.Dispose()
             ds.Clear()
