@@ -225,14 +225,14 @@ Partial Public Class RangoEstadisticoVentaConsolidadoStock
         Label15.Text = ""
         ComboBox1.Items.Clear()
         ComboBox2.Items.Clear()
-        ' Each combo load selects index 0. For ComboBox2 that raises SelectedIndexChanged before
-        ' TextBox13 gets today's date a few lines below.
+        TextBox13.Text = funFecha()
+        ' Each combo load selects an item. For ComboBox2 that raises SelectedIndexChanged, which
+        ' reads the date TextBox13 has just been given.
         cargarcombobox1()
         cargarcombobox2()
         ComboBox1.Enabled = True
         ComboBox2.Enabled = True
         campo_clave_tablas = 0
-        TextBox13.Text = funFecha()
         TextBox1.Focus()
     End Sub
     Public Sub texto()
@@ -279,18 +279,21 @@ Partial Public Class RangoEstadisticoVentaConsolidadoStock
     Private Sub cargarcombobox2()
         'Moneda
         dr = sentFuncion.lista_moneda(EmpCodigo)
+        Dim indicePrioridad As Integer = 0
         ' Tag starts at "0" and ends holding the code of the last row with PRIORIDAD 1.
         ComboBox2.Tag = "0"
         Do While dr.Read
             ComboBox2.Items.Add(dr.Item("DESMONEDA"))
             If dr.Item("PRIORIDAD") = 1 Then
                 ComboBox2.Tag = dr.Item("CODMONEDA")
+                indicePrioridad = ComboBox2.Items.Count - 1
             End If
         Loop
+        dr.Close()
         ' With no currency rows this throws. Setting the index raises SelectedIndexChanged, which
-        ' overwrites Tag with the code found for the first listed description. The PRIORIDAD 1
-        ' code kept above survives only when that first description is blank.
-        ComboBox2.SelectedIndex = 0
+        ' sets Tag from the selected description, so the last PRIORIDAD 1 row (or the first row
+        ' when none has it) becomes the default.
+        ComboBox2.SelectedIndex = indicePrioridad
     End Sub
     Private Sub MonedaCotizacion()
         Try
@@ -320,8 +323,8 @@ Partial Public Class RangoEstadisticoVentaConsolidadoStock
 #End Region
 
     ''' <summary>
-    ''' The order matters here. Limpiar fills ComboBox2, whose SelectedIndexChanged looks up the
-    ''' rate while TextBox13 is still empty, and only then puts today's date in TextBox13.
+    ''' The order matters here. Limpiar puts today's date in TextBox13 before filling ComboBox2,
+    ''' whose SelectedIndexChanged then looks up the rate for that date.
     ''' DecimalMoneda and MonedaCotizacion run again below so the rate is fetched for that date.
     ''' </summary>
     Private Sub InformeEstadisticoVentasConsolidadoStock_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
