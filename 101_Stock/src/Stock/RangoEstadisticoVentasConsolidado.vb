@@ -103,12 +103,12 @@ Partial Public Class RangoEstadisticoVentasConsolidado
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If objXmlNode.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor1" Then
+                If objXmlNode.Attributes.GetNamedItem("key").Value = "RangoEstadisticoComprasCantidadColor1" Then
                     ' Color.FromName does not throw on an unknown name; it returns a colour that
                     ' is not a known colour.
                     TopLeftColor.Color = Color.FromName(objXmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If objXmlNode.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor2" Then
+                If objXmlNode.Attributes.GetNamedItem("key").Value = "RangoEstadisticoComprasCantidadColor2" Then
                     BottomRightColor.Color = Color.FromName(objXmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
@@ -619,9 +619,9 @@ Partial Public Class RangoEstadisticoVentasConsolidado
         ok = CObj("/0123456789" & Chr(8) & Chr(13) & " *")
         If InStr(ok, Chr(car), CompareMethod.Text) = 0 Then car = 0
         ' The slash is appended before the keystroke is applied, so typing past two or five
-        ' characters adds the day and month separators. Backspace is exempt so the user can
-        ' delete.
-        If car <> 8 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+        ' characters adds the day and month separators. Backspace, Enter, a typed slash and
+        ' discarded keys are exempt.
+        If car <> 8 And car <> 0 And car <> 13 And car <> 47 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
             TextBox15.AppendText("/")
         End If
         If car = 13 Then TextBox16.Focus()
@@ -636,7 +636,7 @@ Partial Public Class RangoEstadisticoVentasConsolidado
         ok = CObj("/0123456789" & Chr(8) & Chr(13) & " *")
         If InStr(ok, Chr(car), CompareMethod.Text) = 0 Then car = 0
         ' Same input rules as the Desde date field.
-        If car <> 8 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
+        If car <> 8 And car <> 0 And car <> 13 And car <> 47 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
             TextBox16.AppendText("/")
         End If
         If car = 42 Then TextBox16.Text = Now.ToShortDateString
@@ -904,7 +904,8 @@ Partial Public Class RangoEstadisticoVentasConsolidado
         End If
         If ComboBox3.Text <> "TODOS" Then
             dblRevision = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "ESTADOPRODUCTO", "DESESTADOPRODUCTO", ComboBox3.Text, EmpCodigo, True)
-            condiciones = condiciones & "AND P.CODESTADOPRODUCTO = " & dblRevision & " "
+            condicionesVenta = condicionesVenta & " AND P.CODESTADOPRODUCTO = " & dblRevision & " "
+            condicionesDevolucion = condicionesDevolucion & " AND P.CODESTADOPRODUCTO = " & dblRevision & " "
         End If
     End Sub
 
@@ -967,18 +968,18 @@ Partial Public Class RangoEstadisticoVentasConsolidado
             condicionesVenta += " AND CAST(LI.NUMLINEA AS INT) <= " & CInt(TextBox10.Text.Trim)
             condicionesDevolucion += " AND CAST(LI.NUMLINEA AS INT) <= " & CInt(TextBox10.Text.Trim)
         End If
-        ' Rubro is compared as text here, while ArmarCondicion compares it as an integer.
+        ' Rubro is compared as an integer here, as in ArmarCondicion.
         If (TextBox11.Text.Trim.Length <> 0 And TextBox12.Text.Trim.Length <> 0) Then
-            condicionesVenta = condicionesVenta + "AND R.NUMRUBRO >= '" & EscaparSQL(TextBox11.Text.Trim) & "' AND R.NUMRUBRO <= '" & EscaparSQL(TextBox12.Text.Trim) & "' "
-            condicionesDevolucion = condicionesDevolucion + "AND RU.NUMRUBRO >= '" & EscaparSQL(TextBox11.Text.Trim) & "' AND RU.NUMRUBRO <= '" & EscaparSQL(TextBox12.Text.Trim) & "' "
+            condicionesVenta = condicionesVenta + " AND CAST(R.NUMRUBRO AS INT) >= " & CInt(TextBox11.Text.Trim) & " AND CAST(R.NUMRUBRO AS INT) <= " & CInt(TextBox12.Text.Trim) & " "
+            condicionesDevolucion = condicionesDevolucion + " AND CAST(RU.NUMRUBRO AS INT) >= " & CInt(TextBox11.Text.Trim) & " AND CAST(RU.NUMRUBRO AS INT) <= " & CInt(TextBox12.Text.Trim) & " "
         End If
         If (TextBox11.Text.Trim.Length <> 0 And TextBox12.Text.Trim.Length = 0) Then
-            condicionesVenta = condicionesVenta + "AND R.NUMRUBRO >= '" & EscaparSQL(TextBox11.Text.Trim) & "' "
-            condicionesDevolucion = condicionesDevolucion + "AND RU.NUMRUBRO >= '" & EscaparSQL(TextBox11.Text.Trim) & "' "
+            condicionesVenta = condicionesVenta + " AND CAST(R.NUMRUBRO AS INT) >= " & CInt(TextBox11.Text.Trim) & " "
+            condicionesDevolucion = condicionesDevolucion + " AND CAST(RU.NUMRUBRO AS INT) >= " & CInt(TextBox11.Text.Trim) & " "
         End If
         If (TextBox11.Text.Trim.Length = 0 And TextBox12.Text.Trim.Length <> 0) Then
-            condicionesVenta = condicionesVenta + "AND R.NUMRUBRO <= '" & EscaparSQL(TextBox12.Text.Trim) & "' "
-            condicionesDevolucion = condicionesDevolucion + "AND RU.NUMRUBRO <= '" & EscaparSQL(TextBox12.Text.Trim) & "' "
+            condicionesVenta = condicionesVenta + " AND CAST(R.NUMRUBRO AS INT) <= " & CInt(TextBox12.Text.Trim) & " "
+            condicionesDevolucion = condicionesDevolucion + " AND CAST(RU.NUMRUBRO AS INT) <= " & CInt(TextBox12.Text.Trim) & " "
         End If
 
         If (TextBox15.TextLength <> 0 And TextBox16.TextLength <> 0) Then
@@ -1018,8 +1019,9 @@ Partial Public Class RangoEstadisticoVentasConsolidado
     End Sub
 
     ''' <summary>
-    ''' Each Desde/Hasta pair is checked only when both ends are filled. These are string
-    ''' comparisons, case-insensitive under Option Compare Text, not numeric ones.
+    ''' Each Desde/Hasta pair is checked only when both ends are filled. Line and rubro are
+    ''' compared by number; the others are string comparisons, case-insensitive under Option
+    ''' Compare Text.
     ''' </summary>
     Function Validaciones() As Boolean
 
@@ -1048,7 +1050,7 @@ Partial Public Class RangoEstadisticoVentasConsolidado
         End If
 
         If TextBox9.Text.Trim.Length <> 0 And TextBox10.Text.Trim.Length <> 0 Then
-            If TextBox9.Text > TextBox10.Text Then
+            If Val(TextBox9.Text) > Val(TextBox10.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox10.Focus()
                 Return False
@@ -1056,7 +1058,7 @@ Partial Public Class RangoEstadisticoVentasConsolidado
         End If
 
         If TextBox11.Text.Trim.Length <> 0 And TextBox12.Text.Trim.Length <> 0 Then
-            If TextBox11.Text > TextBox12.Text Then
+            If Val(TextBox11.Text) > Val(TextBox12.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox12.Focus()
                 Return False
