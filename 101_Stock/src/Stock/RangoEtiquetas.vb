@@ -122,8 +122,8 @@ Partial Public Class RangoEtiquetas
 
                 End If
 
-                If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then node.Attributes.GetNamedItem("value").Value = Color1
-                If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then node.Attributes.GetNamedItem("value").Value = Color2
+                If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" AndAlso Not Color1 Is Nothing Then node.Attributes.GetNamedItem("value").Value = Color1
+                If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" AndAlso Not Color2 Is Nothing Then node.Attributes.GetNamedItem("value").Value = Color2
 
             End If
         Next
@@ -544,7 +544,7 @@ Partial Public Class RangoEtiquetas
 
         If KeyAscii = 13 Then cmdMostrar.Focus()
         If KeyAscii = 42 Then
-            Call Mensaje(Fecha1.Mensaje)
+            Call Mensaje(Fecha2.Mensaje)
         End If
     End Sub
 
@@ -641,7 +641,7 @@ Partial Public Class RangoEtiquetas
 
     Private Sub TextBox6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox6.KeyDown
         Select Case e.KeyCode
-            Case Keys.Up : TextBox11.Focus() : e.Handled = True
+            Case Keys.Up : TextBox12.Focus() : e.Handled = True
             Case Keys.Down : TextBox5.Focus() : e.Handled = True
         End Select
     End Sub
