@@ -902,6 +902,12 @@ Partial Public Class RangoExistenciaProductosDetalladoReconstruido
     End Function
     Private Sub ArmarCondicion()
         condicion = ""
+        Select Case FlatComboBox1.SelectedItem
+            Case "POSITIVO" : tipo = 1
+            Case "NEGATIVO" : tipo = 2
+            Case "CERO" : tipo = 3
+            Case Else : tipo = 0
+        End Select
         ' Each range adds at most one fragment, because its three cases are mutually exclusive. A
         ' range with both boxes empty adds nothing. Every fragment starts with AND, so condicion
         ' is either empty or begins with AND and is never a complete WHERE clause by itself.
