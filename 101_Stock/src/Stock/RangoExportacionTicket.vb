@@ -1,6 +1,7 @@
 Namespace Stock
 Partial Public Class RangoExportacionTicket
     Dim banExportar As Int64 = 0
+    Dim banImprimir As Int64 = 0
 
     Dim Loco As New SentVentas.Ventas
 
@@ -451,6 +452,9 @@ Partial Public Class RangoExportacionTicket
             If TextBox4.Text = "RC" Or TextBox4.Text = "RCS" Or TextBox4.Text = "GIRC" Then
                 cmdImprimir.Enabled = False
                 cmdimpgiros.Enabled = True
+            Else
+                cmdImprimir.Enabled = True
+                cmdimpgiros.Enabled = False
             End If
             nomImpresora = ""
             TextBox4.Tag = funcion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE ", "NUMTIPOCOMPRO", TextBox4.Text, EmpCodigo)
@@ -646,18 +650,20 @@ Partial Public Class RangoExportacionTicket
                             candecimales = CANDECIMALESIMPORTE
                         End If
                         Impfactura(nomImpresora, CLng(dr("CODVENTA")), dr("NUMVENTA"))
-                        Cont = Cont + 1
-                        If funcion.Validar_Tabla("ESTADOIMPRESION", "VENTAS", "CODVENTA", dr("CODVENTA"), EmpCodigo) = 0 Then
-                            objVentas.Insertar_reimpresion_venta(CLng(dr("CODVENTA")), UsuCodigo, EmpCodigo, SucCodigo, CInt(TextBox4.Tag), CStr(dr("NUMVENTA")))
+                        If banImprimir = 0 Then
+                            Cont = Cont + 1
+                            If funcion.Validar_Tabla("ESTADOIMPRESION", "VENTAS", "CODVENTA", dr("CODVENTA"), EmpCodigo) = 0 Then
+                                objVentas.Insertar_reimpresion_venta(CLng(dr("CODVENTA")), UsuCodigo, EmpCodigo, SucCodigo, CInt(TextBox4.Tag), CStr(dr("NUMVENTA")))
+                            End If
+                            objVentas.Deshabilitar_Reimpresion(CLng(dr("CODVENTA")), SucCodigo, CLng(TextBox4.Tag), EmpCodigo, UsuCodigo)
                         End If
-                        Deshabilitar_Reexportacion()
-                        objVentas.Deshabilitar_Reimpresion(CLng(dr("CODVENTA")), SucCodigo, CLng(TextBox4.Tag), EmpCodigo, UsuCodigo)
                     End If
                 End While
 
             Catch ex As Exception
                 Throw New Exception(Err.Description)
             Finally
+                dr.Close()
                 If Cont = 0 Then
                     Mensaje("No existen rangos de Facturas para la impresión")
                     Label7.Text = ""
@@ -696,13 +702,14 @@ Partial Public Class RangoExportacionTicket
 
                             Impfactura(nomImpresora, dr("CODVENTA"), dr("NUMVENTA"))
 
-                            Cont = Cont + 1
+                            If banImprimir = 0 Then
+                                Cont = Cont + 1
 
-                            If funcion.Validar_Tabla("ESTADOIMPRESION", "VENTAS", "CODVENTA", dr("CODVENTA"), EmpCodigo) = 0 Then
-                                objVentas.Insertar_reimpresion_venta(CLng(dr("CODVENTA")), UsuCodigo, EmpCodigo, SucCodigo, CInt(TextBox4.Tag), CStr(dr("NUMVENTA")))
+                                If funcion.Validar_Tabla("ESTADOIMPRESION", "VENTAS", "CODVENTA", dr("CODVENTA"), EmpCodigo) = 0 Then
+                                    objVentas.Insertar_reimpresion_venta(CLng(dr("CODVENTA")), UsuCodigo, EmpCodigo, SucCodigo, CInt(TextBox4.Tag), CStr(dr("NUMVENTA")))
+                                End If
+                                objVentas.Deshabilitar_Reimpresion(CLng(dr("CODVENTA")), SucCodigo, CLng(TextBox4.Tag), EmpCodigo, UsuCodigo)
                             End If
-                            Deshabilitar_Reexportacion()
-                            objVentas.Deshabilitar_Reimpresion(CLng(dr("CODVENTA")), SucCodigo, CLng(TextBox4.Tag), EmpCodigo, UsuCodigo)
 
                         Else
 
@@ -735,12 +742,14 @@ Partial Public Class RangoExportacionTicket
                 End If
 
                 Label14.Text = "No fueron impresas:  " & NumerosNoImpresos & " "
+                dr.Close()
             End Try
         End If
 
     End Sub
 
     Public Sub Impfactura(ByVal nomImpresora As String, ByVal codventa As Long, ByVal numventa As String)
+        banImprimir = 0
         'Obtener el cobrador
         Dim strCobrador As String = ""
 
@@ -753,6 +762,7 @@ Partial Public Class RangoExportacionTicket
 
         If strCobrador.Trim = String.Empty Then
             MsgBox("Cobrador no esta definido o fue eliminado...Verifique!!!", MsgBoxStyle.Critical, "Cobrador")
+            banImprimir = 1
             Exit Sub
         End If
 
@@ -842,12 +852,13 @@ Partial Public Class RangoExportacionTicket
                             candecimales = CANDECIMALESIMPORTE
                         End If
                         ImpfacturaTorvelixAuto(nomImpresora, CLng(dr("CODVENTA")), dr("NUMVENTA"))
-                        Cont = Cont + 1
-                        If funcion.Validar_Tabla("ESTADOIMPRESION", "VENTAS", "CODVENTA", dr("CODVENTA"), EmpCodigo) = 0 Then
-                            objVentas.Insertar_reimpresion_venta(CLng(dr("CODVENTA")), UsuCodigo, EmpCodigo, SucCodigo, CInt(TextBox4.Tag), CStr(dr("NUMVENTA")))
+                        If banImprimir = 0 Then
+                            Cont = Cont + 1
+                            If funcion.Validar_Tabla("ESTADOIMPRESION", "VENTAS", "CODVENTA", dr("CODVENTA"), EmpCodigo) = 0 Then
+                                objVentas.Insertar_reimpresion_venta(CLng(dr("CODVENTA")), UsuCodigo, EmpCodigo, SucCodigo, CInt(TextBox4.Tag), CStr(dr("NUMVENTA")))
+                            End If
+                            objVentas.Deshabilitar_Reimpresion(CLng(dr("CODVENTA")), SucCodigo, CLng(TextBox4.Tag), EmpCodigo, UsuCodigo)
                         End If
-                        Deshabilitar_Reexportacion()
-                        objVentas.Deshabilitar_Reimpresion(CLng(dr("CODVENTA")), SucCodigo, CLng(TextBox4.Tag), EmpCodigo, UsuCodigo)
                     End If
                 End While
 
@@ -866,6 +877,7 @@ Partial Public Class RangoExportacionTicket
                 End If
 
                 Label14.Text = "No fueron impresas las facturas con número: " & NumerosNoImpresos & " "
+                dr.Close()
             End Try
         Else
             Try
@@ -892,13 +904,14 @@ Partial Public Class RangoExportacionTicket
 
                             ImpfacturaTorvelixAuto(nomImpresora, dr("CODVENTA"), dr("NUMVENTA"))
 
-                            Cont = Cont + 1
+                            If banImprimir = 0 Then
+                                Cont = Cont + 1
 
-                            If funcion.Validar_Tabla("ESTADOIMPRESION", "VENTAS", "CODVENTA", dr("CODVENTA"), EmpCodigo) = 0 Then
-                                objVentas.Insertar_reimpresion_venta(CLng(dr("CODVENTA")), UsuCodigo, EmpCodigo, SucCodigo, CInt(TextBox4.Tag), CStr(dr("NUMVENTA")))
+                                If funcion.Validar_Tabla("ESTADOIMPRESION", "VENTAS", "CODVENTA", dr("CODVENTA"), EmpCodigo) = 0 Then
+                                    objVentas.Insertar_reimpresion_venta(CLng(dr("CODVENTA")), UsuCodigo, EmpCodigo, SucCodigo, CInt(TextBox4.Tag), CStr(dr("NUMVENTA")))
+                                End If
+                                objVentas.Deshabilitar_Reimpresion(CLng(dr("CODVENTA")), SucCodigo, CLng(TextBox4.Tag), EmpCodigo, UsuCodigo)
                             End If
-                            Deshabilitar_Reexportacion()
-                            objVentas.Deshabilitar_Reimpresion(CLng(dr("CODVENTA")), SucCodigo, CLng(TextBox4.Tag), EmpCodigo, UsuCodigo)
 
                         Else
 
@@ -931,6 +944,7 @@ Partial Public Class RangoExportacionTicket
                 End If
 
                 Label14.Text = "No fueron impresas:  " & NumerosNoImpresos & " "
+                dr.Close()
             End Try
         End If
 
@@ -939,6 +953,7 @@ Partial Public Class RangoExportacionTicket
 
 
         Mensaje("Imprimiendo Factura...")
+        banImprimir = 0
         Dim num As Integer
         Dim StrTipoFactura As String
         Dim StrTicket As String
@@ -966,7 +981,9 @@ Partial Public Class RangoExportacionTicket
                 reporte.PrintToPrinter(1, False, 0, 0)
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                banImprimir = 1
             End Try
+            reporte.Dispose()
 
         Next num
 
@@ -1071,6 +1088,7 @@ Partial Public Class RangoExportacionTicket
                 End If
 
                 Label14.Text = "No fueron exportadas las facturas con número: " & NumerosNoImpresos & " "
+                dr.Close()
             End Try
         Else
             Try
@@ -1137,6 +1155,7 @@ Partial Public Class RangoExportacionTicket
                 End If
 
                 Label14.Text = "No fueron exportadas:  " & NumerosNoImpresos & " "
+                dr.Close()
             End Try
         End If
 
