@@ -24,10 +24,10 @@ Partial Public Class RangoFacPendCobroDir
     Private Color2 As String
 
     ''' <summary>
-    ''' Handles only BottomRightColor.ColorChanged. Both names are captured here because _Closing
+    ''' Handles TopLeftColor.ColorChanged and BottomRightColor.ColorChanged. Both names are captured here because _Closing
     ''' writes Color1 and Color2 back to the settings file whatever their values are at that moment.
     ''' </summary>
-    Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged
+    Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         ' Repaints first so the new gradient shows at once.
         Me.Refresh()
         ' Stored as Color.Name so Configuraciones can read it back with Color.FromName.
@@ -703,7 +703,7 @@ Partial Public Class RangoFacPendCobroDir
 
         End If
         If KeyAscii = 42 Then
-            Mensaje(Fecha1.Mensaje)
+            Mensaje(Fecha2.Mensaje)
         End If
 
 
@@ -815,7 +815,7 @@ Partial Public Class RangoFacPendCobroDir
     Private Sub TextBox6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox6.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox11.Focus()
+                TextBox12.Focus()
                 e.Handled = True
             Case Keys.Down
                 TextBox5.Focus()
