@@ -736,7 +736,7 @@ Partial Public Class RangoFacPendientesCierre
     Private Sub TextBox6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox6.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox11.Focus()
+                TextBox12.Focus()
                 e.Handled = True
             Case Keys.Down
                 TextBox5.Focus()
@@ -780,7 +780,7 @@ Partial Public Class RangoFacPendientesCierre
     Private Sub Fecha1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Fecha1.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox7.Focus()
+                TextBox1.Focus()
                 e.Handled = true
             Case Keys.Down
                 Fecha2.Focus()
@@ -868,15 +868,15 @@ Partial Public Class RangoFacPendientesCierre
     End Sub
 
     ''' <summary>
-    ''' Returns False, and moves focus to TextBox2, only when both boxes are filled and TextBox2
-    ''' sorts before TextBox1. The comparison is on text, so "10" sorts before "9".
+    ''' Returns False, and moves focus to TextBox7, only when both collector boxes are filled and
+    ''' TextBox7 sorts before TextBox8. The comparison is on text, so "10" sorts before "9".
     ''' </summary>
     Function Validaciones() As Boolean
-        If TextBox1.Text.Length <> 0 And TextBox2.Text.Length <> 0 Then
-            If TextBox2.Text < TextBox1.Text Then
+        If TextBox8.Text.Length <> 0 And TextBox7.Text.Length <> 0 Then
+            If TextBox7.Text < TextBox8.Text Then
                 Dim x As String = "El Hasta no puede ser menor al desde. Favor Verifique...."
                 Mensaje(x)
-                TextBox2.Focus()
+                TextBox7.Focus()
                 Return False
             End If
         End If
