@@ -24,11 +24,11 @@ Partial Public Class RangoFacPendientesGrupal
 
     Dim libroCompras As New LibroComprasR90
 
-    Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged
+    Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
 
         'Redibuje el Fondo cada que se llama al evento ColorChanged
         Me.Refresh()
-        ' Color1 and Color2 are set only here, and only when BottomRightColor changes; _Closing
+        ' Color1 and Color2 are set only here, when either colour changes; _Closing
         ' writes them back as they stand. Name gives a known-colour name such as "Control" that
         ' Color.FromName can read back.
         Color1 = TopLeftColor.Color.Name.ToString
@@ -276,6 +276,7 @@ Partial Public Class RangoFacPendientesGrupal
             Mensaje(Fecha1.Mensaje, Nothing)
 
             Keyascii = 0
+            e.Handled = True
         End If
     End Sub
     Private Sub Fecha2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Fecha2.KeyPress
@@ -288,6 +289,7 @@ Partial Public Class RangoFacPendientesGrupal
             Mensaje(Fecha2.Mensaje, Nothing)
 
             Keyascii = 0
+            e.Handled = True
         End If
 
     End Sub
@@ -481,11 +483,11 @@ Partial Public Class RangoFacPendientesGrupal
 
         End If
 
-        ' The exported file name is the Label19 customer name with spaces turned into dashes, a
+        ' When no name was set above, the file name is the Label19 customer name with spaces turned into dashes, a
         ' space, then the start date with slashes turned into dashes, e.g. "GOMEZ ANA" gives
         ' "GOMEZ-ANA " followed by the dashed date; slashes would otherwise be read as folder
         ' separators.
-        nombre_inicio = Replace(Label19.Text.Trim, " ", "-") + " " + Replace(Fecha1.FechaCadena.Trim, "/", "-")
+        If nombre_inicio = "" Then nombre_inicio = Replace(Label19.Text.Trim, " ", "-") + " " + Replace(Fecha1.FechaCadena.Trim, "/", "-")
 
         extension = ".pdf"
 
