@@ -559,7 +559,7 @@ Partial Public Class RangoFacturasEmitidasGentileza
         Else
             ' Inserts the separators while typing. After "12", the next digit "0" first appends
             ' "/", giving "12/0". With MaxLength 10 this produces dd/MM/yyyy.
-            If (a <> 8) And (TextBox3.Text.Length = 2 Or TextBox3.Text.Length = 5) Then
+            If (a <> 8) And (a <> 47) And (TextBox3.Text.Length = 2 Or TextBox3.Text.Length = 5) Then
                 TextBox3.AppendText("/")
             End If
             If a = 13 Then Me.TextBox4.Focus()
@@ -577,7 +577,7 @@ Partial Public Class RangoFacturasEmitidasGentileza
         If InStr(ValidKeyChars, Chr(a)) = 0 Then
             a = 0
         Else
-            If (a <> 8) And (TextBox4.Text.Length = 2 Or TextBox4.Text.Length = 5) Then
+            If (a <> 8) And (a <> 47) And (TextBox4.Text.Length = 2 Or TextBox4.Text.Length = 5) Then
                 TextBox4.AppendText("/")
             End If
             If a = 13 Then Me.cmdMostrar.Focus()
@@ -642,7 +642,7 @@ Partial Public Class RangoFacturasEmitidasGentileza
             Dim Mitabla As New Buscar
             Dim funcionBuscar As New Funcion.Funcion
 
-            Mitabla.Text = "TipoComprobante"
+            Mitabla.Text = "Moneda"
             ' Lists the company's currencies; the chosen CODMONEDA is kept in Tag, which
             ' MonedaCotizacion reads.
             Mitabla.Cargar_Datos(funcionBuscar.Buscar_Tabla("CODMONEDA", "NUMMONEDA", campos, "MONEDA", dondes, EmpCodigo, 1))
@@ -717,9 +717,10 @@ Partial Public Class RangoFacturasEmitidasGentileza
             TxtMoneda1.DataBindings.Clear()
             TxtMoneda1.TextoSQL(TxtMoneda1.Text)
         Catch ex As Exception
+            TxtMoneda1.Text = ""
         Finally
             If TxtMoneda1.Text.Length = 0 Then
-                Mensaje("No existe una cotización cargada para la fecha " & TextBox3.Text & " , por favor ingrese una")
+                Mensaje("No existe una cotización cargada para la fecha " & TextBox4.Text & " , por favor ingrese una")
             End If
         End Try
     End Sub
