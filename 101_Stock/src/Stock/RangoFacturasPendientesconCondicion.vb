@@ -319,7 +319,7 @@ Partial Public Class RangoFacturasPendientesconCondicion
 
         Select Case e.KeyCode
             Case Keys.Up
-                Me.TextBox8.Focus()
+                Me.TextBox7.Focus()
             Case Keys.Down
                 Me.TextBox3.Focus()
         End Select
@@ -406,7 +406,7 @@ Partial Public Class RangoFacturasPendientesconCondicion
             ' Adds separators while typing: at lengths 2 and 5 a '/' is appended before the key,
             ' so typing 01020 yields "01/02/0". Backspace is excluded so deleting back to those
             ' lengths adds no extra '/'.
-            If KeyAscii <> 8 And (TextBox3.Text.Length = 2 Or TextBox3.Text.Length = 5) Then
+            If KeyAscii <> 8 And KeyAscii <> 47 And (TextBox3.Text.Length = 2 Or TextBox3.Text.Length = 5) Then
                 TextBox3.AppendText("/")
             End If
             If KeyAscii = 13 Then
@@ -432,7 +432,7 @@ Partial Public Class RangoFacturasPendientesconCondicion
             KeyAscii = 0
         Else
 
-            If KeyAscii <> 8 And (TextBox4.Text.Length = 2 Or TextBox4.Text.Length = 5) Then
+            If KeyAscii <> 8 And KeyAscii <> 47 And (TextBox4.Text.Length = 2 Or TextBox4.Text.Length = 5) Then
                 TextBox4.AppendText("/")
             End If
 
@@ -816,7 +816,7 @@ Partial Public Class RangoFacturasPendientesconCondicion
         ' an item added in cargarcombobox1. When none matches, orden keeps its previous value,
         ' which is Nothing on the first run.
         If ComboBox1.SelectedItem = "Orden Numero Factura" Then orden = ", NUMVENTA"
-        If ComboBox1.SelectedItem = "Orden por Cliente" Then orden = ", APELLIDO"
+        If ComboBox1.SelectedItem = "Orden por Nombre Cliente" Then orden = ", APELLIDO"
         If ComboBox1.SelectedItem = "Orden por Tipo de Comprobante" Then orden = ", DESCOMPROBANTE"
         ' CheckBox1 is hidden in the designer, so while it stays hidden the user cannot choose
         ' descending order.
@@ -943,7 +943,7 @@ Partial Public Class RangoFacturasPendientesconCondicion
     Private Sub TextBox11_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles TextBox11.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                Me.TextBox5.Focus()
+                Me.TextBox6.Focus()
             Case Keys.Down
                 Me.TextBox8.Focus()
         End Select
