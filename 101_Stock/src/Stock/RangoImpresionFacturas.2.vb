@@ -52,6 +52,7 @@ Public Class RangoImpresionFacturas
     Dim decimales As Integer
     Dim candecimales As Integer
     Dim nombrereport As String
+    Dim codventa_imprimir As Long
 
     ''' <summary>
     ''' Refresh repaints the gradient with the new colour at once. The colour names are kept in
@@ -163,7 +164,7 @@ Public Class RangoImpresionFacturas
         For Each elem In xmlDoc("configuration")("Usuario")
 
             If elem.Name = "add" Then
-                If elem.Attributes.GetNamedItem("key").Value = "FacturaVenta" Then
+                If elem.Attributes.GetNamedItem("key").Value = "RangoImpresionFacturas" Then
                     If Me.WindowState = FormWindowState.Maximized Then
                         elem.Attributes.GetNamedItem("value").Value = "1"
                     Else
@@ -171,11 +172,11 @@ Public Class RangoImpresionFacturas
                     End If
                 End If
 
-                If elem.Attributes.GetNamedItem("key").Value = "FacturaVentaColor1" Then
+                If elem.Attributes.GetNamedItem("key").Value = "RangoImpresionFacturasColor1" Then
                     elem.Attributes.GetNamedItem("value").Value = Color1
                 End If
 
-                If elem.Attributes.GetNamedItem("key").Value = "FacturaVentaColor2" Then
+                If elem.Attributes.GetNamedItem("key").Value = "RangoImpresionFacturasColor2" Then
                     elem.Attributes.GetNamedItem("value").Value = Color2
                 End If
             End If
@@ -556,16 +557,20 @@ Public Class RangoImpresionFacturas
 
             ' Each row triggers its own print job, so a range of N sales sends N jobs to the
             ' printer.
-            While Dr.Read
-                ImprimeComprobantesDirecto(Dr("CODVENTA"))
-                Mensaje("Imprimiendo factura/s...!")
-                Limpiar()
-            End While
-            Dr.Close()
+            Try
+                While Dr.Read
+                    ImprimeComprobantesDirecto(Dr("CODVENTA"))
+                    Mensaje("Imprimiendo factura/s...!")
+                    Limpiar()
+                End While
+            Finally
+                Dr.Close()
+            End Try
         End If
     End Sub
 
     Public Sub ImprimeComprobantesDirecto(ByVal CODVENTA As Long)
+        codventa_imprimir = CODVENTA
         Impfactura(Principal.nomImpresora)
     End Sub
 
@@ -599,10 +604,12 @@ Public Class RangoImpresionFacturas
         Dim rp As New ReportDocument()
         rp.Load(reporte)
         ruta = ruta & "\" & "DsBalance.xsd"
-        rp.SetDataSource(InformesCrystal.impFacturaNuevoFormato(ruta, EmpCodigo, EmpDescripcion, SucCodigo, SucDescripcion, TextBox1.Text, candecimales))
+        rp.SetDataSource(InformesCrystal.impFacturaNuevoFormato(ruta, EmpCodigo, EmpDescripcion, SucCodigo, SucDescripcion, codventa_imprimir, candecimales))
         rp.PrintOptions.PrinterName = nomImpresora
         ' One copy, not collated; start and end page 0 print every page.
         rp.PrintToPrinter(1, False, 0, 0)
+        rp.Close()
+        rp.Dispose()
     End Sub
 
     Private Sub PrintReport(ByVal printerName As String, ByVal CODVENTA As Long)
