@@ -717,11 +717,12 @@ Partial Public Class RangoImpresionFacturas
         archiRpt = archi21
         archiRpt = archiRpt & "\" & nombre & ".rpt"
 
-        Dim reporte_reporte As New ReportDocument
-        Dim reporte_reporte2 As New ReportDocument
+        Dim reporte_reporte As ReportDocument
+        Dim reporte_reporte2 As ReportDocument
         archi21 += "\DsBalance.xsd"
         reporte_reporte = New impFacturaElectronica
         reporte_reporte2 = New impFacturaElectronicaLogo
+        Try
 
         Dim orden As Integer
         Dim ordenCantImpresiones As Integer = 0
@@ -755,6 +756,12 @@ Partial Public Class RangoImpresionFacturas
                 Next
             End If
         Next
+        Finally
+            reporte_reporte.Close()
+            reporte_reporte.Dispose()
+            reporte_reporte2.Close()
+            reporte_reporte2.Dispose()
+        End Try
     End Sub
 
     Private Sub Label3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.Click
