@@ -322,7 +322,7 @@ Partial Public Class RangoImpresionFacturas2
                 End If
                 e.Handled = True
             ElseIf sentFuncion.Validar_datos("REMISION", "TipoComprobante", "CodComprobante", TextBox7.Tag, EmpCodigo) = 1 And sentFuncion.Validar_datos("ELECTRONICO", "TipoComprobante", "CodComprobante", TextBox7.Tag, EmpCodigo) = 1 Then
-                Buscar_Tabla("REMISION R inner join TIPOCOMPROBANTE T on R.CODCOMPROBANTE = T.CODCOMPROBANTE inner join CLIENTES C on R.CODCLIENTE = C.CODCLIENTE", "rtrim('Nota de Remision ' + rtrim(T.DESCOMPROBANTE) + ' ' + rtrim(R.NUMDEVOLUCION))", "R.CODREMISION", "rtrim(R.NUMREMISION)", "Buscar Comprobantes de Remision", " R.CODSUCURSAL = " & TextBox1.Tag & " AND R.CODCOMPROBANTE = " & TextBox7.Tag & " and R.CODEMPRESA = ", "", "", "ltrim(rtrim(C.APELLIDO) + ' ' + rtrim(C.NOMBRE))", "Cliente", "convert(varchar(10), R.FECHAENTREGA, 103)", "Fecha", "", "", "", "", "")
+                Buscar_Tabla("REMISION R inner join TIPOCOMPROBANTE T on R.CODCOMPROBANTE = T.CODCOMPROBANTE inner join CLIENTES C on R.CODCLIENTE = C.CODCLIENTE", "rtrim('Nota de Remision ' + rtrim(T.DESCOMPROBANTE) + ' ' + rtrim(R.NUMREMISION))", "R.CODREMISION", "rtrim(R.NUMREMISION)", "Buscar Comprobantes de Remision", " R.CODSUCURSAL = " & TextBox1.Tag & " AND R.CODCOMPROBANTE = " & TextBox7.Tag & " and R.CODEMPRESA = ", "", "", "ltrim(rtrim(C.APELLIDO) + ' ' + rtrim(C.NOMBRE))", "Cliente", "convert(varchar(10), R.FECHAENTREGA, 103)", "Fecha", "", "", "", "", "")
                 If Campo_clave_tablas <> 0 Then
                     TextBox9.Tag = Campo_clave_tablas
                     TextBox9.Text = Campo_numero_tablas
@@ -367,7 +367,7 @@ Partial Public Class RangoImpresionFacturas2
                 End If
                 e.Handled = True
             ElseIf sentFuncion.Validar_datos("REMISION", "TipoComprobante", "CodComprobante", TextBox7.Tag, EmpCodigo) = 1 And sentFuncion.Validar_datos("ELECTRONICO", "TipoComprobante", "CodComprobante", TextBox7.Tag, EmpCodigo) = 1 Then
-                Buscar_Tabla("REMISION R inner join TIPOCOMPROBANTE T on R.CODCOMPROBANTE = T.CODCOMPROBANTE inner join CLIENTES C on R.CODCLIENTE = C.CODCLIENTE", "rtrim('Nota de Remision ' + rtrim(T.DESCOMPROBANTE) + ' ' + rtrim(R.NUMDEVOLUCION))", "R.CODREMISION", "rtrim(R.NUMREMISION)", "Buscar Comprobantes de Remision", " R.CODSUCURSAL = " & TextBox1.Tag & " AND R.CODCOMPROBANTE = " & TextBox7.Tag & " and R.CODEMPRESA = ", "", "", "ltrim(rtrim(C.APELLIDO) + ' ' + rtrim(C.NOMBRE))", "Cliente", "convert(varchar(10), R.FECHAENTREGA, 103)", "Fecha", "", "", "", "", "")
+                Buscar_Tabla("REMISION R inner join TIPOCOMPROBANTE T on R.CODCOMPROBANTE = T.CODCOMPROBANTE inner join CLIENTES C on R.CODCLIENTE = C.CODCLIENTE", "rtrim('Nota de Remision ' + rtrim(T.DESCOMPROBANTE) + ' ' + rtrim(R.NUMREMISION))", "R.CODREMISION", "rtrim(R.NUMREMISION)", "Buscar Comprobantes de Remision", " R.CODSUCURSAL = " & TextBox1.Tag & " AND R.CODCOMPROBANTE = " & TextBox7.Tag & " and R.CODEMPRESA = ", "", "", "ltrim(rtrim(C.APELLIDO) + ' ' + rtrim(C.NOMBRE))", "Cliente", "convert(varchar(10), R.FECHAENTREGA, 103)", "Fecha", "", "", "", "", "")
                 If Campo_clave_tablas <> 0 Then
                     TextBox10.Tag = Campo_clave_tablas
                     TextBox10.Text = Campo_numero_tablas
@@ -463,7 +463,7 @@ Partial Public Class RangoImpresionFacturas2
                 Dim Ventana As PrintDialog = New PrintDialog
                 Dim Docimp As PrintDocument = New PrintDocument
                 Ventana.Document = Docimp
-                Ventana.ShowDialog()
+                If Ventana.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
                 nomImpresora = Ventana.PrinterSettings.PrinterName
 
                 ImprimirComprobante2(nomImpresora)
@@ -479,7 +479,7 @@ Partial Public Class RangoImpresionFacturas2
                 Dim Docimp As PrintDocument = New PrintDocument
 
                 Ventana.Document = Docimp
-                Ventana.ShowDialog()
+                If Ventana.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
                 nomImpresora = Ventana.PrinterSettings.PrinterName
                 imprimirNCE(nomImpresora)
             Else
@@ -493,9 +493,9 @@ Partial Public Class RangoImpresionFacturas2
                 Dim Docimp As PrintDocument = New PrintDocument
 
                 Ventana.Document = Docimp
-                Ventana.ShowDialog()
+                If Ventana.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
                 nomImpresora = Ventana.PrinterSettings.PrinterName
-                imprimirNCE(nomImpresora)
+                ImpRemElectronico(nomImpresora)
             Else
                 Mensaje("Ingrese un comprobante tipo de comprobante electrónico")
             End If
@@ -833,6 +833,8 @@ Partial Public Class RangoImpresionFacturas2
                 objrptVenta.PrintToPrinter(1, False, 0, 0)
             Next
         Next
+        objrptVenta.Close()
+        objrptVenta.Dispose()
     End Sub
 
     Public Sub imprimirNCE(ByVal NomImpresora As String)
@@ -840,7 +842,7 @@ Partial Public Class RangoImpresionFacturas2
         Dim ConfigRpt As Funcion.Sistema = New Funcion.Sistema
         Dim SentInformes As SentInformes.Informes = New SentInformes.Informes
         Dim Tienda As String = ""
-        Dim rpt As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+        Dim rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument
         Dim AppPath As String = ConfigRpt.AppPath(False)
         Dim canImpresiones, totImpresiones As Integer
         Try
@@ -870,6 +872,8 @@ Partial Public Class RangoImpresionFacturas2
                 rpt.PrintToPrinter(1, False, 0, 0)
             Next
         Next
+        rpt.Close()
+        rpt.Dispose()
     End Sub
 
     Public Sub ImprimirComprobante3(ByVal codventa As Long)
@@ -946,8 +950,8 @@ Partial Public Class RangoImpresionFacturas2
 
         rptRemision.DataSourceConnections.Clear()
 
-        For Each dr As DataRow In dtCodDevolucion.DefaultView.ToTable().Rows
-            coddevolucion = dr("CODREMISION")
+        For Each dr As DataRow In dtCodVentas.DefaultView.ToTable().Rows
+            coddevolucion = dr("CodVenta")
 
             rptRemision.SetDataSource(SentInformes.ImpEntregaMercaderiaElectronicoNew(AppPath, EmpCodigo, EmpDescripcion, coddevolucion, SucCodigo))
             rptRemision.PrintOptions.PrinterName = nomImpresora
@@ -956,6 +960,8 @@ Partial Public Class RangoImpresionFacturas2
                 rptRemision.PrintToPrinter(1, False, 0, 0)
             Next
         Next
+        rptRemision.Close()
+        rptRemision.Dispose()
     End Sub
 
     Private Sub Label3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.Click
