@@ -190,9 +190,9 @@ Partial Public Class RangoImpresionTransferencia
         If Tecla = 42 Then
             If TextBox4.Text.Trim.Length > 0 Then
                 Buscar_Tabla("TRANFERENCIA", "NUMTRANSFERENCIA", "CODTRANSFERENCIA", "CONVERT(VARCHAR(10),FECHATRANSFERENCIA,103)", "Buscar Transferencias", "CODCOMPROBANTE = " & TextBox4.Tag & " AND CODEMPRESA = ")
-            End If
-            If Campo_clave_tablas <> "0" Then
-                TextBox2.Text = Campo_descripcion_tablas
+                If Campo_clave_tablas <> "0" Then
+                    TextBox2.Text = Campo_descripcion_tablas
+                End If
             End If
             e.Handled = True
         End If
@@ -204,9 +204,9 @@ Partial Public Class RangoImpresionTransferencia
         If Tecla = 42 Then
             If TextBox4.Text.Trim.Length > 0 Then
                 Buscar_Tabla("TRANFERENCIA", "NUMTRANSFERENCIA", "CODTRANSFERENCIA", "CONVERT(VARCHAR(10),FECHATRANSFERENCIA,103)", "Buscar Transferencias", "CODCOMPROBANTE = " & TextBox4.Tag & " AND CODEMPRESA = ")
-            End If
-            If Campo_clave_tablas <> "0" Then
-                TextBox3.Text = Campo_descripcion_tablas
+                If Campo_clave_tablas <> "0" Then
+                    TextBox3.Text = Campo_descripcion_tablas
+                End If
             End If
             e.Handled = True
         End If
@@ -467,6 +467,8 @@ Partial Public Class RangoImpresionTransferencia
             End Try
             If PD.ShowDialog = DialogResult.OK Then
                 nomImpresora = PD.PrinterSettings.PrinterName
+            Else
+                nomImpresora = ""
             End If
             If nomImpresora = "" Then
                 Mensaje("Transferencia no impresa")
@@ -527,6 +529,7 @@ Partial Public Class RangoImpresionTransferencia
                     Mensaje("No fueron impresas " & facturas & " Facturas porque no poseen un Nº de Operación")
                 End If
                 Label14.Text = "No fueron impresas las facturas con número: " & nrofact & " "
+                Data.Close()
             End Try
         Else
             Try
@@ -578,6 +581,7 @@ Partial Public Class RangoImpresionTransferencia
                     Mensaje("No fueron impresas:  " & facturas & " Facturas porque no estan autorizadas o no poseen Nro. de Timbrado")
                 End If
                 Label14.Text = "No fueron impresas:  " & nrofact & " "
+                Data.Close()
 
             End Try
         End If
@@ -817,6 +821,7 @@ Partial Public Class RangoImpresionTransferencia
                 Mensaje("No fueron impresas " & facturas & " Transferencias")
             End If
             Label14.Text = "No fueron impresas las Transferencias con número: " & nrofact & " "
+            Data.Close()
         End Try
 
     End Sub
