@@ -18,10 +18,10 @@ Partial Public Class RangoListadoCobranzasMes
 
 
     ''' <summary>
-    ''' Only BottomRightColor raises this, yet both colour names are captured. Color1 and Color2 are
-    ''' what _Closing writes back, so they keep their initial value until this handler first runs.
+    ''' Both colour controls raise this, and both colour names are captured. Color1 and Color2 are
+    ''' what _Closing writes back, and _Closing also takes them from the controls before saving.
     ''' </summary>
-    Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged
+    Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged, TopLeftColor.ColorChanged
         Me.Refresh()
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
@@ -128,6 +128,8 @@ Partial Public Class RangoListadoCobranzasMes
         ' creo un objeto para manipular el archivo xml 
         Dim drArchivo As New System.IO.FileInfo(strDirectorioArchivo & "\ElriVo.xml")
         Dim Doc As New XmlDocument()
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
 
         Doc.Load(drArchivo.FullName)
         Dim nodo As XmlNode
@@ -710,7 +712,7 @@ Partial Public Class RangoListadoCobranzasMes
     Private Sub TextBox6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox6.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                Me.TextBox11.Focus()
+                Me.TextBox12.Focus()
                 e.Handled = True
             Case Keys.Down
                 Me.TextBox5.Focus()
@@ -731,7 +733,7 @@ Partial Public Class RangoListadoCobranzasMes
     Private Sub TextBox8_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox8.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                Me.TextBox15.Focus()
+                Me.TextBox5.Focus()
                 e.Handled = True
             Case Keys.Down
                 Me.TextBox7.Focus()
@@ -836,7 +838,7 @@ Partial Public Class RangoListadoCobranzasMes
     ''' </summary>
     Function Validaciones() As Boolean
         If TextBox1.Text.Length <> 0 And TextBox2.Text.Length <> 0 Then
-            If TextBox2.Text < TextBox1.Text Then
+            If Val(TextBox2.Text) < Val(TextBox1.Text) Then
                 Principal.Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....", Nothing)
                 TextBox2.Focus()
                 Validaciones = False
