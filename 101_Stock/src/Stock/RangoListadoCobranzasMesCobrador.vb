@@ -16,8 +16,8 @@ Partial Public Class RangoListadoCobranzasMesCobrador
     Dim tipo As Integer
     Dim condicion, orden As String
     ''' <summary>
-    ''' Names of the two gradient colours that are saved on close. They are filled only in
-    ''' ColorChanged.
+    ''' Names of the two gradient colours that are saved on close. They are filled in
+    ''' ColorChanged and again from the pickers in _Closing.
     ''' </summary>
     Dim Color1, Color2 As String
 
@@ -132,6 +132,8 @@ Partial Public Class RangoListadoCobranzasMesCobrador
         strNewExePath = Path.GetDirectoryName(strLoc)
         FInfo = New FileInfo(strNewExePath + "\ElriVo.xml")
 
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
 
         Dim xml As New XmlDocument()
         xml.Load(FInfo.FullName)
@@ -663,7 +665,7 @@ Partial Public Class RangoListadoCobranzasMesCobrador
         End If
 
         If KeyAscii = 42 Then
-            Principal.Mensaje(Fecha1.Mensaje, Nothing)
+            Principal.Mensaje(Fecha2.Mensaje, Nothing)
         End If
     End Sub
 
@@ -787,7 +789,7 @@ Partial Public Class RangoListadoCobranzasMesCobrador
     Private Sub TextBox6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox6.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox11.Focus()
+                TextBox12.Focus()
                 e.Handled = True
             Case Keys.Down
                 TextBox5.Focus()
@@ -809,7 +811,7 @@ Partial Public Class RangoListadoCobranzasMesCobrador
     Private Sub TextBox8_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox8.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox15.Focus()
+                TextBox5.Focus()
                 e.Handled = True
             Case Keys.Down
                 TextBox7.Focus()
@@ -925,7 +927,7 @@ Partial Public Class RangoListadoCobranzasMesCobrador
     Public Function Validaciones() As Boolean
         Validaciones = True
         If TextBox1.Text.Length <> 0 And TextBox2.Text.Length <> 0 Then
-            If TextBox2.Text < TextBox1.Text Then
+            If Val(TextBox2.Text) < Val(TextBox1.Text) Then
                 Principal.Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....", Nothing)
                 TextBox2.Focus()
                 Validaciones = False
