@@ -26,7 +26,7 @@ Partial Public Class RangoListadoFacPendCobro
 #Region "Propiedades"
 
     ''' <summary>
-    ''' Colour names written back to ElriVo.xml on close. They are filled only from ColorChanged.
+    ''' Colour names written back to ElriVo.xml on close. They are filled after loading and from ColorChanged.
     ''' </summary>
     Dim Color1 As String
     Dim Color2 As String
@@ -36,7 +36,7 @@ Partial Public Class RangoListadoFacPendCobro
 #Region "Formulario"
     ''' <summary>
     ''' Handles only BottomRightColor. Refresh repaints the gradient with the new colour, and both
-    ''' names are captured so _Closing saves them in the form Color.FromName reads back.
+    ''' names are captured so _Closing saves them in the form Configuraciones reads back.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles BottomRightColor.ColorChanged
         Me.Refresh()
@@ -101,17 +101,28 @@ Partial Public Class RangoListadoFacPendCobro
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                ' Keys are the form name plus "Color1" or "Color2". Color.FromName turns the
-                ' stored name back into a colour.
+                ' Keys are the form name plus "Color1" or "Color2". ColorDesdeNombre turns the
+                ' stored name, or the hex ARGB that Name gives for a custom colour, back into a colour.
                 If child.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    Me.TopLeftColor.Color = Drawing.Color.FromName(child.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = ColorDesdeNombre(child.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If child.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    Me.BottomRightColor.Color = Drawing.Color.FromName(child.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = ColorDesdeNombre(child.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
+        Me.Color1 = TopLeftColor.Color.Name.ToString
+        Me.Color2 = BottomRightColor.Color.Name.ToString
     End Sub
+
+    Private Function ColorDesdeNombre(ByVal nombre As String) As Drawing.Color
+        Dim c As Drawing.Color = Drawing.Color.FromName(nombre)
+        Dim argb As Integer
+        If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, System.Globalization.NumberStyles.HexNumber, System.Globalization.CultureInfo.InvariantCulture, argb) Then
+            Return Drawing.Color.FromArgb(argb)
+        End If
+        Return c
+    End Function
     ''' <summary>
     ''' Writes window state and colours back to the same file. Only entries that already exist are
     ''' updated; no new "add" element is ever created, so a key absent from the file is never
@@ -544,7 +555,7 @@ Partial Public Class RangoListadoFacPendCobro
     Private Sub Fecha2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Fecha2.KeyPress
         Dim KeyAscii As Short = Asc(e.KeyChar)
         If KeyAscii = 13 Then Me.TextBox8.Focus()
-        If KeyAscii = 42 Then Mensaje(Fecha1.Mensaje)
+        If KeyAscii = 42 Then Mensaje(Fecha2.Mensaje)
     End Sub
 
     ''' <summary>
