@@ -14,9 +14,8 @@ Partial Public Class RangoMaquinasCant
     Dim Color2 As String
 
     ''' <summary>
-    ''' Only the bottom-right picker is wired here, and Color1 and Color2 are assigned nowhere else.
-    ''' The names saved on closing are those read at the last change of this picker, or Nothing if
-    ''' it never changed this session. Refresh repaints with the new colour at once.
+    ''' Only the bottom-right picker is wired here. Closing reads both pickers again before saving,
+    ''' so the saved names are the current ones. Refresh repaints with the new colour at once.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles BottomRightColor.ColorChanged
 
@@ -116,6 +115,8 @@ Partial Public Class RangoMaquinasCant
         Dim cNodo As XmlDocument = New XmlDocument
         cNodo.Load(Arq.FullName)
         Dim NodoEmpr As Xml.XmlNode
+        Color1 = TopLeftColor.Color.Name.ToString()
+        Color2 = BottomRightColor.Color.Name.ToString()
         For Each NodoEmpr In cNodo("configuration")("Usuario")
             If NodoEmpr.Name = "add" Then
                 If NodoEmpr.Attributes.GetNamedItem("key").Value = Me.Name.ToString() Then
