@@ -3,6 +3,7 @@ Imports System.Xml
 Imports CrystalDecisions.CrystalReports.Engine
 Imports System.Reflection
 Imports System.Drawing.Drawing2D
+Imports System.Globalization
 
 
 Namespace Stock
@@ -22,13 +23,13 @@ Partial Public Class RangoMaquinasCliente
     Dim Color2 As String
 #Region "    Cuadro de Colores"
     ''' <summary>
-    ''' Runs only when BottomRightColor changes. Color1 and Color2 are filled only here, and
-    ''' _Closing writes whatever they hold into the settings file.
+    ''' Runs only when BottomRightColor changes. Color1 and Color2 are filled here and again in
+    ''' _Closing, which writes them into the settings file.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged
         ' Repaints at once so the new gradient shows.
         Refresh()
-        ' The colour name is stored so Configuraciones can rebuild it with Color.FromName.
+        ' The colour name is stored so Configuraciones can rebuild it with ColorGuardado.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -92,15 +93,26 @@ Partial Public Class RangoMaquinasCliente
                     End If
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = ColorGuardado(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = ColorGuardado(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next nodo
 
     End Sub
+    ''' <summary>
+    ''' Rebuilds a stored colour from its name. A custom colour is stored as its ARGB hex value.
+    ''' </summary>
+    Private Function ColorGuardado(ByVal valor As String) As Color
+        Dim c As Color = Color.FromName(valor)
+        Dim argb As Integer
+        If Not c.IsKnownColor AndAlso Integer.TryParse(valor, NumberStyles.HexNumber, CultureInfo.InvariantCulture, argb) Then
+            c = Color.FromArgb(argb)
+        End If
+        Return c
+    End Function
     ''' <summary>
     ''' Writes the state back into the same file on every close. Only add nodes already in the file
     ''' are updated. A key that is missing is not created, so that setting is not kept.
@@ -113,6 +125,8 @@ Partial Public Class RangoMaquinasCliente
         Dim rutaExe As String
         rutaExe = xmlruta
         rutaExe = Path.GetDirectoryName(xmlruta)
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
 
         Dim archivo = New FileInfo(rutaExe & "\ElriVo.xml")
         Dim doc = New XmlDocument()
@@ -158,8 +172,7 @@ Partial Public Class RangoMaquinasCliente
     End Sub
     ''' <summary>
     ''' Clears every filter box and label, visible or hidden, and selects the default grouping and
-    ''' ordering buttons. Fecha3 and Fecha4, the visible sale-date range, are reset only in Texto,
-    ''' so they keep their values here.
+    ''' ordering buttons. Fecha3 and Fecha4, the visible sale-date range, are also reset here.
     ''' </summary>
     Private Sub Limpiar()
         TextBox1.Text = ""
@@ -196,6 +209,8 @@ Partial Public Class RangoMaquinasCliente
         Label32.Text = ""
         Fecha1.ResetText()
         Fecha2.ResetText()
+        Fecha3.ResetText()
+        Fecha4.ResetText()
         FlatRadioButton1.Checked = True
         FlatRadioButton4.Checked = True
         ' TextBox6 is the first visible filter field.
@@ -625,7 +640,7 @@ Partial Public Class RangoMaquinasCliente
             cmdMostrar.Focus()
         End If
         If car = 42 Then
-            Mensaje(Fecha1.Mensaje, Nothing)
+            Mensaje(Fecha2.Mensaje, Nothing)
         End If
 
     End Sub
@@ -856,13 +871,12 @@ Partial Public Class RangoMaquinasCliente
     End Sub
     ''' <summary>
     ''' Only the TextBox1/TextBox2 pair is checked here. The city, seller and date ranges reach
-    ''' ArmarCondicion unchecked. The comparison is between strings, so "10" counts as less than "9"
-    ''' and is rejected as a reversed range.
+    ''' ArmarCondicion unchecked. The comparison is numeric, through Val.
     ''' </summary>
     Function Validaciones() As Boolean
         ' And does not short-circuit, so both lengths are read in every case.
         If TextBox1.Text.Length <> 0 And TextBox2.Text.Length <> 0 Then
-            If TextBox2.Text < TextBox1.Text Then
+            If Val(TextBox2.Text) < Val(TextBox1.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....", Nothing)
                 TextBox2.Focus()
                 Return False
