@@ -192,7 +192,7 @@ Partial Public Class RangoMovimientoAjustes
         TextBox8.Text = ""
         TextBox15.Text = ""
         TextBox16.Text = ""
-        Label2.Text = ""
+        Label2.Text = "Tipo"
         Label18.Text = ""
         Label21.Text = ""
         Label30.Text = ""
@@ -456,7 +456,7 @@ Partial Public Class RangoMovimientoAjustes
             ' the dd/mm/yyyy layout: after two digits such as 12, the next digit yields "12/" plus
             ' that digit, and the same happens after "12/34". Backspace skips this so the user can
             ' delete past a slash. MaxLength 10 fits that layout exactly.
-            If Not KeyAscii = 8 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+            If Not KeyAscii = 8 And Not KeyAscii = 47 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
                 TextBox15.AppendText("/")
             End If
 
@@ -476,7 +476,7 @@ Partial Public Class RangoMovimientoAjustes
         If InStr(sPermitidos, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
-            If Not KeyAscii = 8 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
+            If Not KeyAscii = 8 And Not KeyAscii = 47 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
                 TextBox16.AppendText("/")
             End If
 
@@ -744,9 +744,9 @@ Partial Public Class RangoMovimientoAjustes
     Function Validaciones() As Boolean
 
         If TextBox1.Text.Trim.Length <> 0 And TextBox2.Text.Trim.Length <> 0 Then
-            ' Branch and product bounds are compared as strings, so "9" counts as greater than
-            ' "10".
-            If TextBox1.Text > TextBox2.Text Then
+            ' Branch bounds are compared as numbers when both are numeric; product bounds are
+            ' compared as strings.
+            If IIf(IsNumeric(TextBox1.Text) And IsNumeric(TextBox2.Text), Val(TextBox1.Text) > Val(TextBox2.Text), TextBox1.Text > TextBox2.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox2.Focus()
                 Validaciones = False
@@ -824,7 +824,7 @@ Partial Public Class RangoMovimientoAjustes
                 TextBox15.Text = CStr(CDate(TextBox15.Text))
                 If TextBox16.Text.Trim.Length <> 0 Then
                     ' Only warns and refocuses; Validaciones is what blocks the report.
-                    If CDate(TextBox16.Text) < CDate(TextBox15.Text) Then
+                    If IsDate(TextBox16.Text) AndAlso CDate(TextBox16.Text) < CDate(TextBox15.Text) Then
                         Mensaje("La fecha desde debe ser menor")
                         TextBox15.Focus()
                     End If
