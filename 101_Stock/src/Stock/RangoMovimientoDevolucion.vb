@@ -31,7 +31,8 @@ Partial Public Class RangoMovimientoDevolucion
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) _
     Handles BottomRightColor.ColorChanged, TopLeftColor.ColorChanged
         Refresh() ' Actualizar el control 
-        ' The colour is stored by Color.Name and restored with Color.FromName.
+        ' The colour is stored by Color.Name and restored by name, or from the hex ARGB value that
+        ' Color.Name gives for a custom colour.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -85,14 +86,22 @@ Partial Public Class RangoMovimientoDevolucion
                     End If
                 End If
                 If Node.Attributes.GetNamedItem("key").Value = "MovimientoDevolucionColor1" Then
-                    Me.TopLeftColor.Color = System.Drawing.Color.FromName(Node.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = ColorDesdeNombre(Node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If Node.Attributes.GetNamedItem("key").Value = "MovimientoDevolucionColor2" Then
-                    Me.BottomRightColor.Color = System.Drawing.Color.FromName(Node.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = ColorDesdeNombre(Node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
+    Private Function ColorDesdeNombre(ByVal nombre As String) As System.Drawing.Color
+        Dim c As System.Drawing.Color = System.Drawing.Color.FromName(nombre)
+        Dim argb As Integer
+        If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
+            c = System.Drawing.Color.FromArgb(argb)
+        End If
+        Return c
+    End Function
     ''' <summary>
     ''' The same file is rewritten on every close. Only keys already present are updated; missing
     ''' keys are never added.
@@ -719,16 +728,15 @@ Partial Public Class RangoMovimientoDevolucion
             End If
 
             ' CDate cannot fail here only because Validaciones already ran and rewrote both date
-            ' boxes with parsed dates. The date enters the SQL text as the Date-to-String
-            ' conversion renders it.
+            ' boxes with parsed dates. The date enters the SQL text in the yyyyMMdd form.
             If (TextBox15.Text.Trim.Length <> 0 And TextBox16.Text.Trim.Length <> 0) Then
-                condiciones &= "AND D.FECHADEVOLUCION >= '" & CDate(TextBox15.Text.Trim) & "' AND D.FECHADEVOLUCION <= '" & CDate(TextBox16.Text.Trim) & "' "
+                condiciones &= "AND D.FECHADEVOLUCION >= '" & CDate(TextBox15.Text.Trim).ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & "' AND D.FECHADEVOLUCION <= '" & CDate(TextBox16.Text.Trim).ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & "' "
             End If
             If TextBox15.Text.Trim.Length <> 0 And TextBox16.Text.Trim.Length = 0 Then
-                condiciones &= "AND D.FECHADEVOLUCION >= '" & CDate(TextBox15.Text.Trim) & "' "
+                condiciones &= "AND D.FECHADEVOLUCION >= '" & CDate(TextBox15.Text.Trim).ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & "' "
             End If
             If TextBox15.Text.Trim.Length = 0 And TextBox16.Text.Trim.Length <> 0 Then
-                condiciones &= "AND D.FECHADEVOLUCION <= '" & CDate(TextBox16.Text.Trim) & "' "
+                condiciones &= "AND D.FECHADEVOLUCION <= '" & CDate(TextBox16.Text.Trim).ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & "' "
             End If
 
         End If
