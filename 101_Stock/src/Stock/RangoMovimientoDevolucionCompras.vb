@@ -1138,7 +1138,7 @@ Partial Public Class RangoMovimientoDevolucionCompras
             Me.TxtMoneda1.DataBindings.Clear()
             Me.TxtMoneda1.TextoSQL(TxtMoneda1.Text)
         Catch ex As Exception
-
+            Me.TxtMoneda1.Text = ""
         Finally
             ' An empty rate after the lookup, whether it failed or not, asks the user to enter one
             ' for that date.
