@@ -685,7 +685,7 @@ Partial Public Class RangoMovimientoInventario
             Case "CANTIDAD"
                 unorden = "CANTIDAD"
             Case "COSTO"
-                unorden = "COSTOPP"
+                unorden = "COSTOULTIMO"
             Case "TOTALINVENTARIO"
                 unorden = "TOTALINVENTARIO"
         End Select
