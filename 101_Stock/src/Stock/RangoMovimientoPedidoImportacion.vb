@@ -26,7 +26,7 @@ Partial Public Class RangoMovimientoPedidoImportacion
     Dim ds As New DataSet
     Dim DsMover As New DataSet
     ''' <summary>
-    ''' Set only by ColorChanged and written to the settings file on closing.
+    ''' Set from the loaded colours and by ColorChanged, and written to the settings file on closing.
     ''' </summary>
     Dim Color1 As String   'Cambiar Form
     Dim Color2 As String
@@ -85,14 +85,16 @@ Partial Public Class RangoMovimientoPedidoImportacion
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If elemento.Attributes.GetNamedItem("key").Value = "RangoControlCargaOrdenesCompraColor1" Then
+                If elemento.Attributes.GetNamedItem("key").Value = "RangoMovimientoOrdenCompraColor1" Then
                     TopLeftColor.Color = Color.FromName(elemento.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If elemento.Attributes.GetNamedItem("key").Value = "RangoControlCargaOrdenesCompraColor2" Then
+                If elemento.Attributes.GetNamedItem("key").Value = "RangoMovimientoOrdenCompraColor2" Then
                     BottomRightColor.Color = Color.FromName(elemento.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
     End Sub
     ''' <summary>
     ''' On every close, writes the current window state and colour names into matching add elements
@@ -712,7 +714,7 @@ Partial Public Class RangoMovimientoPedidoImportacion
             Case "CANTIDAD DE PRODUCTO" : orden = ",CANTIDAD "
             Case "NINGUNO" : orden = ""
         End Select
-        If CheckBox1.Checked = True Then
+        If CheckBox1.Checked = True And orden <> "" Then
             orden = orden + " DESC "
         End If
     End Sub
