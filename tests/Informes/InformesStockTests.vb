@@ -161,6 +161,21 @@ Public Class InformesStockTests
     End Sub
 
     ''' <summary>
+    ''' Movimiento de Presupuestos opens in the company's main currency (PRIORIDAD 1), not in the
+    ''' first one by name, so its amounts are not divided by the dollar's rate.
+    ''' </summary>
+    <Fact>
+    Public Sub MovimientoPresupuestos_AbreEnLaMonedaPrincipal()
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim pantalla As Form = Nothing
+            Cerrando(Sub() pantalla = Sesion.Pulsar("MovimientoToolStripMenuItem5"))
+            Assert.Equal("GUARANIES", pantalla.Controls.Find("ComboBox2", True).Single.Text)
+            pantalla.Close()
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Stock Valorizado: a branch code typed into its range shows the branch's name when the box is
     ''' left, and an account that does not exist is cleared with its message.
     ''' </summary>

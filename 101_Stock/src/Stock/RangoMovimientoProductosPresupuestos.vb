@@ -238,6 +238,8 @@ Partial Public Class RangoMovimientoProductosPresupuestos
         ComboBox2.Items.Clear()
         ComboBox7.Items.Clear()
         ComboBox5.Items.Clear()
+        ' The To date defaults to today, and MonedaCotizacion looks up the rate for this date.
+        TextBox13.Text = funFecha()
         cargarcombobox1()
         cargarcombobox2()
         cargarcombobox5()
@@ -249,8 +251,6 @@ Partial Public Class RangoMovimientoProductosPresupuestos
         ' campo_clave_tablas is a String, so this stores "0". Comparisons with 0 elsewhere convert
         ' it back to a number.
         campo_clave_tablas = 0
-        ' The To date defaults to today, and MonedaCotizacion looks up the rate for this date.
-        TextBox13.Text = funFecha()
 
         TextBox1.Focus()
     End Sub
@@ -331,16 +331,19 @@ Partial Public Class RangoMovimientoProductosPresupuestos
         ' "0" stays as the Tag when no currency has PRIORIDAD 1. If several do, the last one read
         ' wins.
         ComboBox2.Tag = "0"
+        Dim indicePrioridad As Integer = 0
         Do While dr.Read
-            ComboBox2.Items.Add(dr("DESMONEDA"))
+            Dim indiceActual As Integer = ComboBox2.Items.Add(dr("DESMONEDA"))
             If dr("PRIORIDAD") = 1 Then
                 ComboBox2.Tag = dr("CODMONEDA")
+                indicePrioridad = indiceActual
             End If
         Loop
+        dr.Close()
         ' Setting the index raises SelectedIndexChanged, which replaces the Tag set in the loop
-        ' with the code found for the first listed currency. It throws if lista_moneda returned no
+        ' with the code found for the selected currency. It throws if lista_moneda returned no
         ' rows.
-        ComboBox2.SelectedIndex = 0
+        ComboBox2.SelectedIndex = indicePrioridad
     End Sub
 
     Private Sub MonedaCotizacion()
@@ -409,6 +412,7 @@ Partial Public Class RangoMovimientoProductosPresupuestos
 
     Private Sub cmdLimpiar_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles cmdLimpiar.Click
         Limpiar()
+        texto()
     End Sub
 
     Private Sub cmdMostrar_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles cmdMostrar.Click
