@@ -86,12 +86,12 @@ Partial Public Class RangoMovimientoRecepcion
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If node.Attributes.GetNamedItem("key").Value = "OrdenCompraColor1" Then
+                If node.Attributes.GetNamedItem("key").Value = "RangoMovimientoRecepcionColor1" Then
                     ' Setting the color raises ColorChanged, which also records the name in
                     ' Color1/Color2.
                     TopLeftColor.Color = System.Drawing.Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If node.Attributes.GetNamedItem("key").Value = "OrdenCompraColor2" Then
+                If node.Attributes.GetNamedItem("key").Value = "RangoMovimientoRecepcionColor2" Then
                     BottomRightColor.Color = System.Drawing.Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
@@ -430,7 +430,7 @@ Partial Public Class RangoMovimientoRecepcion
         Else
             ' The slash is added before the typed key lands, so typing 01022024 yields 01/02/2024
             ' within MaxLength 10. Backspace never adds one.
-            If Not (KeyAscii = 8) And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+            If Not (KeyAscii = 8) And Not (KeyAscii = 47) And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
                 Me.TextBox15.AppendText("/")
             End If
             If KeyAscii = 13 Then
@@ -455,7 +455,7 @@ Partial Public Class RangoMovimientoRecepcion
         If InStr(strValid, Chr(KeyAscii), CompareMethod.Text) = 0 Then
             KeyAscii = 0
         Else
-            If Not (KeyAscii = 8) And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
+            If Not (KeyAscii = 8) And Not (KeyAscii = 47) And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
                 Me.TextBox16.AppendText("/")
             End If
             If KeyAscii = 13 Then
