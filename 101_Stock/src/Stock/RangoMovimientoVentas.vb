@@ -445,7 +445,7 @@ Partial Public Class RangoMovimientoVentas
             Case Keys.Up
                 ' Up and Down walk a fixed loop: branch from, branch to, start date, end date,
                 ' currency, rate, then back to branch from.
-                TextBox3.Focus()
+                TextBox4.Focus()
 
             Case Keys.Down
 
@@ -476,7 +476,7 @@ Partial Public Class RangoMovimientoVentas
         End If
     End Sub
     Private Sub TextBox13_Validated1(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox13.Validated
-        If TextBox2.Text.Length <> 0 Then
+        If TextBox13.Text.Length <> 0 Then
             Try
                 TextBox13.Text = CType(TextBox13.Text, Date)
                 If TextBox2.Text.Trim.Length <> 0 Then
