@@ -785,23 +785,23 @@ Partial Public Class RangoControlCargaIngProductoTerminado
     End Sub
     Public Function Validaciones() As Boolean
         If TextBox1.Text.Trim.Length <> 0 And TextBox2.Text.Trim.Length <> 0 Then
-            ' Branch, voucher type and order bounds are compared as text, so "10" counts as
-            ' smaller than "9". Supplier bounds below go through Val and compare as numbers.
-            If TextBox1.Text > TextBox2.Text Then
+            ' Branch, voucher type and order bounds go through Val and compare as numbers, as
+            ' supplier bounds below do, so "9" to "10" passes.
+            If Val(TextBox1.Text) > Val(TextBox2.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox2.Focus()
                 Return False
             End If
         End If
         If TextBox7.Text.Trim.Length <> 0 And TextBox8.Text.Trim.Length <> 0 Then
-            If TextBox7.Text > TextBox8.Text Then
+            If Val(TextBox7.Text) > Val(TextBox8.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox8.Focus()
                 Return False
             End If
         End If
         If TextBox11.Text.Trim.Length <> 0 And TextBox12.Text.Trim.Length <> 0 Then
-            If TextBox11.Text > TextBox12.Text Then
+            If Val(TextBox11.Text) > Val(TextBox12.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox12.Focus()
                 Return False

@@ -748,20 +748,20 @@ PaintEventArgs)
 
     ''' <summary>
     ''' Only the branch, document type and date ranges are checked here. Branch and type codes are
-    ''' compared as text, with case ignored under Option Compare Text. Dates are rewritten through
+    ''' compared through Val, so "9" to "10" passes. Dates are rewritten through
     ''' CDate, so the boxes end up in the current culture's date form before ArmarCondicion reads
     ''' them.
     ''' </summary>
     Function Validaciones() As Boolean
         If TextBox1.Text.Trim.Length <> 0 And TextBox2.Text.Trim.Length <> 0 Then
-            If TextBox1.Text > TextBox2.Text Then
+            If Val(TextBox1.Text) > Val(TextBox2.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox2.Focus()
                 Return False
             End If
         End If
         If TextBox7.Text.Trim.Length <> 0 And TextBox8.Text.Trim.Length <> 0 Then
-            If TextBox7.Text > TextBox8.Text Then
+            If Val(TextBox7.Text) > Val(TextBox8.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox8.Focus()
                 Return False
