@@ -525,10 +525,9 @@ Partial Public Class RangoControlCargaOrdenProduccion
             KeyAscii = 0
         Else
 
-            If KeyAscii <> 8 Then
+            If KeyAscii <> 8 And KeyAscii <> 13 And KeyAscii <> 47 Then
                 ' The slash is appended before the pressed character is inserted, so typing
-                ' 01012024 yields 01/01/2024 within the 10-character limit. This check runs before
-                ' Enter and '*' are tested, so those keys also add a slash at length 2 or 5.
+                ' 01012024 yields 01/01/2024 within the 10-character limit.
                 If TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5 Then
                     TextBox15.AppendText("/")
                 End If
@@ -557,7 +556,7 @@ Partial Public Class RangoControlCargaOrdenProduccion
             KeyAscii = 0
         Else
 
-            If KeyAscii <> 8 Then
+            If KeyAscii <> 8 And KeyAscii <> 13 And KeyAscii <> 47 Then
                 If TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5 Then
                     TextBox16.AppendText("/")
                 End If

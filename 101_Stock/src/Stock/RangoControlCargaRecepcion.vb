@@ -466,8 +466,8 @@ PaintEventArgs)
     End Sub
 
     ''' <summary>
-    ''' Runs before the key's character is inserted. Any accepted key other than Backspace,
-    ''' including Enter, space and '*', appends "/" when the text is 2 or 5 characters long. Typing
+    ''' Runs before the key's character is inserted. Any accepted key other than Backspace, Enter
+    ''' and '/', space and '*' included, appends "/" when the text is 2 or 5 characters long. Typing
     ''' 01012024 therefore becomes 01/01/2024, which fits MaxLength 10.
     ''' </summary>
     Private Sub TextBox15_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox15.KeyPress
@@ -477,7 +477,7 @@ PaintEventArgs)
         If InStr(caracteresvalidos, Chr(Tecla), CompareMethod.Text) = 0 Then
             Tecla = 0
         Else
-            If Not Tecla = 8 Then
+            If Not Tecla = 8 And Not Tecla = 13 And Not Tecla = 47 Then
                 If TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5 Then
                     TextBox15.AppendText("/")
                 End If
@@ -504,7 +504,7 @@ PaintEventArgs)
         If InStr(caracteresvalidos, Chr(Tecla), CompareMethod.Text) = 0 Then
             Tecla = 0
         Else
-            If Not Tecla = 8 Then
+            If Not Tecla = 8 And Not Tecla = 13 And Not Tecla = 47 Then
                 If TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5 Then
                     TextBox16.AppendText("/")
                 End If
