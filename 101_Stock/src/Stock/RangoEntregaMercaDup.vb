@@ -467,7 +467,7 @@ Partial Public Class RangoEntregaMercaDup
             If keyAscii <> 8 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then TextBox2.AppendText("/")
             If keyAscii = 13 Then TextBox13.Focus()
             ' '*' replaces the box with today's date.
-            If keyAscii = 42 Then TextBox2.Text = funFecha()
+            If keyAscii = 42 Then TextBox2.Text = funFecha() : keyAscii = 0
         End If
         If keyAscii = 0 Then e.Handled = True
     End Sub
@@ -479,7 +479,7 @@ Partial Public Class RangoEntregaMercaDup
         If InStr(Cfechas, Chr(keyAscii), CompareMethod.Text) = 0 Then keyAscii = 0
         If keyAscii <> 0 And keyAscii <> 8 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then TextBox13.AppendText("/")
         If keyAscii = 13 Then TextBox17.Focus()
-        If keyAscii = 42 Then TextBox13.Text = funFecha()
+        If keyAscii = 42 Then TextBox13.Text = funFecha() : keyAscii = 0
         If keyAscii = 0 Then e.Handled = True
     End Sub
 
