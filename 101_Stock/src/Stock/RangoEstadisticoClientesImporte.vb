@@ -675,10 +675,9 @@ Partial Public Class RangoEstadisticoClientesImporte
                         Mensaje("La fecha Hasta debe ser mayor")
                         TextBox16.Text = ""
                         TextBox16.Focus()
-                    End If
                     ' The year is taken as the last four characters of each date; with 15/03/2024
                     ' and 10/01/2025 the Hasta is rejected.
-                    If Funcion.Cadenas.Derecha(TextBox15.Text, 4) <> Funcion.Cadenas.Derecha(TextBox16.Text, 4) Then
+                    ElseIf Funcion.Cadenas.Derecha(TextBox15.Text, 4) <> Funcion.Cadenas.Derecha(TextBox16.Text, 4) Then
                         Mensaje("La Fecha Hasta debe estar dentro del mismo año")
                         TextBox16.Text = ""
                         TextBox16.Focus()

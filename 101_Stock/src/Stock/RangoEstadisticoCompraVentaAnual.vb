@@ -551,11 +551,10 @@ Partial Public Class RangoEstadisticoCompraVentaAnual
                         Mensaje("La fecha Hasta debe ser mayor")
                         TextBox3.Text = ""
                         TextBox3.Focus()
-                    End If
                     ' Same-year check on the last four characters. "01/01/2024" against
-                    ' "31/12/2025" is rejected. This check and the order check above run
-                    ' independently, so both messages can appear.
-                    If Funcion.Cadenas.Derecha(TextBox2.Text, 4) <> Funcion.Cadenas.Derecha(TextBox3.Text, 4) Then
+                    ' "31/12/2025" is rejected. It runs only when the order check above
+                    ' passes, so one message appears at a time.
+                    ElseIf Funcion.Cadenas.Derecha(TextBox2.Text, 4) <> Funcion.Cadenas.Derecha(TextBox3.Text, 4) Then
                         Mensaje("La Fecha Hasta debe estar dentro del mismo año")
                         TextBox3.Text = ""
                         TextBox3.Focus()

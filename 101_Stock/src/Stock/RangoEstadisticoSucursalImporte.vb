@@ -679,8 +679,7 @@ Partial Public Class RangoEstadisticoSucursalImporte
                         Mensaje("La fecha Hasta debe ser mayor")
                         TextBox16.Text = ""
                         TextBox16.Focus()
-                    End If
-                    If Funcion.Cadenas.Derecha(TextBox15.Text, 4) <> Funcion.Cadenas.Derecha(TextBox16.Text, 4) Then
+                    ElseIf Funcion.Cadenas.Derecha(TextBox15.Text, 4) <> Funcion.Cadenas.Derecha(TextBox16.Text, 4) Then
                         Mensaje("La Fecha Hasta debe estar dentro del mismo año")
                         TextBox16.Text = ""
                         TextBox16.Focus()

@@ -889,11 +889,10 @@ Partial Public Class RangoEstadisticoVentasCantidad
                         Mensaje("La fecha Hasta debe ser mayor")
                         TextBox16.Text = ""
                         TextBox16.Focus()
-                    End If
                     ' A range may not cross years. It compares the last four characters of each
                     ' text, so it depends on the year ending the date string, which keeps it in
                     ' step with MesesAfectados.
-                    If Funcion.Cadenas.Derecha(TextBox15.Text, 4) <> Funcion.Cadenas.Derecha(TextBox16.Text, 4) Then
+                    ElseIf Funcion.Cadenas.Derecha(TextBox15.Text, 4) <> Funcion.Cadenas.Derecha(TextBox16.Text, 4) Then
                         Mensaje("La Fecha Hasta debe estar dentro del mismo año")
                         TextBox16.Text = ""
                         TextBox16.Focus()
