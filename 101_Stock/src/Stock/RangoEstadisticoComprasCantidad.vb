@@ -798,9 +798,9 @@ Partial Public Class RangoEstadisticoComprasCantidad
         ' copy, so a rejected key is dropped through e.Handled below, not by changing e.KeyChar.
         OK = "/0123456789" & Chr(8) & Chr(13) & " *"
         If InStr(OK, Chr(Keyascii)) = 0 Then Keyascii = 0
-        ' Any key except backspace, rejected keys included, appends "/" once the text is 2 or 5
-        ' characters long. Typing 1,5,0,3 gives "15/03".
-        If Keyascii <> 8 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+        ' Any accepted key except backspace appends "/" once the text is 2 or 5 characters long.
+        ' Typing 1,5,0,3 gives "15/03".
+        If Keyascii <> 0 And Keyascii <> 8 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
             TextBox15.AppendText("/")
         End If
         If Keyascii = 13 Then TextBox16.Focus()
@@ -820,7 +820,7 @@ Partial Public Class RangoEstadisticoComprasCantidad
 
         OK = "/0123456789" & Chr(8) & Chr(13) & " *"
         If InStr(OK, Chr(Keyascii)) = 0 Then Keyascii = 0
-        If Keyascii <> 8 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
+        If Keyascii <> 0 And Keyascii <> 8 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
             TextBox16.AppendText("/")
         End If
         If Keyascii = 42 Then
