@@ -653,7 +653,6 @@ Partial Public Class RangoImpresionTicket
                         If funcion.Validar_Tabla("ESTADOIMPRESION", "VENTAS", "CODVENTA", ventaSql("CODVENTA"), EmpCodigo) = 0 Then
                             sentVentas.Insertar_reimpresion_venta(ventaSql("CODVENTA"), UsuCodigo, EmpCodigo, SucCodigo, TextBox4.Tag, ventaSql("NUMVENTA"))
                         End If
-                        Deshabilitar_Reimpresion()
                         sentVentas.Deshabilitar_Reimpresion(ventaSql("CODVENTA"), SucCodigo, TextBox4.Tag, EmpCodigo, UsuCodigo)
                     End If
                 End While
@@ -677,6 +676,7 @@ Partial Public Class RangoImpresionTicket
                     Call Principal.Mensaje(Mensaje)
                 End If
                 Label14.Text = "No fueron impresas las facturas con número: " & paranoEdecimal & " "
+                ventaSql.Close()
             End Try
         Else
             Try
@@ -709,7 +709,6 @@ Partial Public Class RangoImpresionTicket
                                 sentVentas.Insertar_reimpresion_venta(ventaSql("CODVENTA"), UsuCodigo, EmpCodigo, SucCodigo, TextBox4.Tag, ventaSql("NUMVENTA"))
 
                             End If
-                            Deshabilitar_Reimpresion()
                             sentVentas.Deshabilitar_Reimpresion(ventaSql("CODVENTA"), SucCodigo, TextBox4.Tag, EmpCodigo, UsuCodigo)
                         Else
                             paranoE = paranoE + 1
@@ -739,6 +738,7 @@ Partial Public Class RangoImpresionTicket
                     Call Principal.Mensaje(Mensaje)
                 End If
                 Label14.Text = "No fueron impresas:  " & paranoEdecimal & " "
+                ventaSql.Close()
             End Try
         End If
     End Sub
@@ -874,7 +874,6 @@ Partial Public Class RangoImpresionTicket
                         If funcion.Validar_Tabla("ESTADOIMPRESION", "VENTAS", "CODVENTA", ventaSql("CODVENTA"), EmpCodigo) = 0 Then
                             sentVentas.Insertar_reimpresion_venta(ventaSql("CODVENTA"), UsuCodigo, EmpCodigo, SucCodigo, TextBox4.Tag, ventaSql("NUMVENTA"))
                         End If
-                        Deshabilitar_Reimpresion()
                         sentVentas.Deshabilitar_Reimpresion(ventaSql("CODVENTA"), SucCodigo, TextBox4.Tag, EmpCodigo, UsuCodigo)
                     End If
                 End While
@@ -895,6 +894,7 @@ Partial Public Class RangoImpresionTicket
                     Call Principal.Mensaje(Mensaje)
                 End If
                 Label14.Text = "No fueron impresas las facturas con número: " & paranoEdecimal & " "
+                ventaSql.Close()
             End Try
         Else
             Try
@@ -923,7 +923,6 @@ Partial Public Class RangoImpresionTicket
                                 sentVentas.Insertar_reimpresion_venta(ventaSql("CODVENTA"), UsuCodigo, EmpCodigo, SucCodigo, TextBox4.Tag, ventaSql("NUMVENTA"))
 
                             End If
-                            Deshabilitar_Reimpresion()
                             sentVentas.Deshabilitar_Reimpresion(ventaSql("CODVENTA"), SucCodigo, TextBox4.Tag, EmpCodigo, UsuCodigo)
                         Else
                             paranoE = paranoE + 1
@@ -953,6 +952,7 @@ Partial Public Class RangoImpresionTicket
                     Call Principal.Mensaje(Mensaje)
                 End If
                 Label14.Text = "No fueron impresas:  " & paranoEdecimal & " "
+                ventaSql.Close()
             End Try
         End If
     End Sub
@@ -1110,6 +1110,7 @@ Partial Public Class RangoImpresionTicket
                     Call Principal.Mensaje(Mensaje)
                 End If
                 Label14.Text = "No fueron impresas las facturas con número: " & paranoEdecimal & " "
+                ventaSql.Close()
             End Try
         Else
             Try
@@ -1149,6 +1150,7 @@ Partial Public Class RangoImpresionTicket
                     Call Principal.Mensaje(Mensaje)
                 End If
                 Label14.Text = "No fueron impresas:  " & paranoEdecimal & " "
+                ventaSql.Close()
             End Try
         End If
     End Sub
