@@ -8,6 +8,7 @@ Partial Public Class RangoImpresionTicket
 
     Inherits System.Windows.Forms.Form
     Dim banExportar As Long = 0
+    Dim banImprimir As Long = 0
     Dim cantidadLineas As Integer
     ''' <summary>
     ''' Loco supplies the invoice reader, while sentVentas writes the reprint records.
@@ -643,9 +644,10 @@ Partial Public Class RangoImpresionTicket
                         Else
                             candecimales = CANDECIMALESIMPORTE
                         End If
-                        ' Cont counts every invoice handed to Impfactura, including one where
-                        ' Impfactura returns early because no cashier is found.
+                        ' Cont counts the invoices Impfactura prints. One it returns early on,
+                        ' because no cashier is found, is skipped: not counted, no reprint record.
                         Impfactura(nomImpresora, ventaSql("CODVENTA"), ventaSql("NUMVENTA"))
+                        If banImprimir = 1 Then Continue While
                         Cont = Cont + 1
                         ' ESTADOIMPRESION is read again after printing. A reprint record is
                         ' inserted only while the invoice is still at 0, then reprinting is
@@ -704,6 +706,7 @@ Partial Public Class RangoImpresionTicket
                                 candecimales = CANDECIMALESIMPORTE
                             End If
                             Impfactura(nomImpresora, ventaSql("CODVENTA"), ventaSql("NUMVENTA"))
+                            If banImprimir = 1 Then Continue While
                             Cont = Cont + 1
                             If funcion.Validar_Tabla("ESTADOIMPRESION", "VENTAS", "CODVENTA", ventaSql("CODVENTA"), EmpCodigo) = 0 Then
                                 sentVentas.Insertar_reimpresion_venta(ventaSql("CODVENTA"), UsuCodigo, EmpCodigo, SucCodigo, TextBox4.Tag, ventaSql("NUMVENTA"))
@@ -745,13 +748,15 @@ Partial Public Class RangoImpresionTicket
 
     Sub Impfactura(ByVal nomImpresora As String, ByVal codventa As Long, ByVal numventa As String)
         Dim cobrador As String = ""
+        banImprimir = 0
         cobrador = funcion.Descripcion_Tabla("CO.DESCOBRADOR", "COBRADOR CO, CAJA CA, CAJAINGRESOS CI, CAJAFACTURASCOBRADAS CB, VENTAS V", "V.CODVENTA = " & codventa & " AND CA.CODCOBRADOR = CO.CODCOBRADOR AND CI.NUMCAJA = CA.NUMCAJA AND CI.CODINGRESO = CB.CODINGRESO AND CB.CODVENTA = V.CODVENTA AND V.CODEMPRESA = " & EmpCodigo & " -----", "JUAN PEREZ GOMEZ", EmpCodigo)
         Dim adelanto As Decimal = 0
         adelanto = funcion.Descripcion_Tabla("'') AS NADA, SUM((CFC.IMPORTE*CFC.COTIZACION1)/CI.COTIZACION1", "CAJAINGRESOS CI, CAJAFORMACOBRO CFC, VENTAS V, CAJAFACTURASCOBRADAS CF ", "V.CODVENTA = " & codventa & " AND V.CODEMPRESA = " & EmpCodigo & " AND CFC.CODINGRESO = CI.CODINGRESO AND CI.CODINGRESO = CF.CODINGRESO AND CF.CODVENTA = V.CODVENTA ------------", "JUAN PEREZ GOMEZ", EmpCodigo)
-        ' An empty cashier name stops this invoice before any ticket is sent. The caller still
-        ' records the reprint and disables it afterwards.
+        ' An empty cashier name stops this invoice before any ticket is sent, and the caller
+        ' skips it.
         If cobrador.Trim = String.Empty Then
             MsgBox("Cobrador no esta definido o fue eliminado...Verifique!!!", MsgBoxStyle.Critical, "Cobrador")
+            banImprimir = 1
             Exit Sub
         End If
         ' GIRC prints a transfer slip and RC or RCS a transfer receipt, both with
