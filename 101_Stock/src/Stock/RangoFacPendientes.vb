@@ -656,7 +656,7 @@ Partial Public Class RangoFacPendientes
     Private Sub TextBox6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox6.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox11.Focus() : e.Handled = True
+                TextBox12.Focus() : e.Handled = True
             Case Keys.Down
                 TextBox5.Focus() : e.Handled = True
         End Select
@@ -777,15 +777,15 @@ Partial Public Class RangoFacPendientes
 
 #Region "Validaciones y Condicion"
     ''' <summary>
-    ''' Only the TextBox1/TextBox2 pair is checked, and only when both hold text. The comparison is
-    ''' between the strings, not numbers. Returning False stops cmdMostrar_Click before any SQL is
-    ''' built.
+    ''' Only the collector pair TextBox8/TextBox7 is checked, and only when both hold text. The
+    ''' comparison is between the strings, as ArmarCondicion compares them. Returning False stops
+    ''' cmdMostrar_Click before any SQL is built.
     ''' </summary>
     Function Validaciones() As Boolean
-        If TextBox1.Text.Length <> 0 And TextBox2.Text.Length <> 0 Then
-            If TextBox2.Text < TextBox1.Text Then
+        If TextBox8.Text.Length <> 0 And TextBox7.Text.Length <> 0 Then
+            If TextBox7.Text < TextBox8.Text Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....", Nothing)
-                TextBox2.Focus()
+                TextBox7.Focus()
                 Return False
             End If
         End If
