@@ -929,12 +929,11 @@ Partial Public Class RangoFacPendCobroDir
 
     ''' <summary>
     ''' Only the client range is checked, and only when both ends are filled; an empty end always
-    ''' passes. The comparison is between texts, not numbers: Desde "9" with Hasta "10" is rejected
-    ''' because "10" sorts before "9".
+    ''' passes. The numbers are compared as numbers, so Desde "9" with Hasta "10" passes.
     ''' </summary>
     Function Validaciones() As Boolean
         If TextBox1.Text.Length <> 0 And TextBox2.Text.Length <> 0 Then
-            If TextBox2.Text < TextBox1.Text Then
+            If Val(TextBox2.Text) < Val(TextBox1.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox2.Focus()
                 Return False
