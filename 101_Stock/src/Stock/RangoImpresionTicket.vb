@@ -235,7 +235,7 @@ Partial Public Class RangoImpresionTicket
             ' The invoice lookup is filtered by the voucher type in TextBox4.Tag and opens only
             ' once a type is entered.
             If TextBox4.Text.Trim.Length > 0 Then Buscar_Tabla("VENTAS", "NUMVENTA", "CODVENTA", "CONVERT(VARCHAR(10),FECHAVENTA,103)", "Buscar Facturas", "CODCOMPROBANTE = " & TextBox4.Tag & " AND CODEMPRESA = ", "", "", "", "", "", "", "", "", "", "", "")
-            If Not Campo_clave_tablas = "0" Then TextBox2.Text = Campo_descripcion_tablas
+            If TextBox4.Text.Trim.Length > 0 And Not Campo_clave_tablas = "0" Then TextBox2.Text = Campo_descripcion_tablas
             e.Handled = True
         End If
         If Key = 0 Then e.Handled = True
@@ -246,7 +246,7 @@ Partial Public Class RangoImpresionTicket
         If Key = 13 Then Fecha1.Focus()
         If Key = 42 Then
             If TextBox4.Text.Trim.Length > 0 Then Buscar_Tabla("VENTAS", "NUMVENTA", "CODVENTA", "CONVERT(VARCHAR(10),FECHAVENTA,103)", "Buscar Facturas", "CODCOMPROBANTE = " & TextBox4.Tag & " AND CODEMPRESA = ", "", "", "", "", "", "", "", "", "", "", "")
-            If Not Campo_clave_tablas = "0" Then TextBox3.Text = Campo_descripcion_tablas
+            If TextBox4.Text.Trim.Length > 0 And Not Campo_clave_tablas = "0" Then TextBox3.Text = Campo_descripcion_tablas
             e.Handled = True
         End If
         If Key = 0 Then e.Handled = True
@@ -797,7 +797,7 @@ Partial Public Class RangoImpresionTicket
             '--------------------------
             Dim pdDialog As New System.Drawing.Printing.PrintDocument
 
-            PrintDialog1.ShowDialog()
+            If PrintDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
             nomImpresora = PrintDialog1.PrinterSettings.PrinterName
             PrintDialog1.Dispose()
 
