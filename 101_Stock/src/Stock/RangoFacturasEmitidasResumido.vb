@@ -686,7 +686,7 @@ Partial Public Class RangoFacturasEmitidasResumido
             Dim clausulas As String = "CODEMPRESA = "
             Dim frm As New Buscar
             Dim sent As New Funcion.Funcion
-            frm.Text = "TipoComprobante"
+            frm.Text = "Moneda"
             frm.Cargar_Datos(sent.Buscar_Tabla("CODMONEDA", "NUMMONEDA", campos, "MONEDA", clausulas, EmpCodigo, 1))
             frm.ShowDialog()
             If frm.DialogResult = Windows.Forms.DialogResult.OK Then
@@ -769,12 +769,12 @@ Partial Public Class RangoFacturasEmitidasResumido
             TxtMoneda1.DataBindings.Clear()
             TxtMoneda1.TextoSQL(TxtMoneda1.Text)
         Catch ex As Exception
-
+            TxtMoneda1.Text = ""
         Finally
             ' An empty rate box after the lookup shows the message, whether or not the lookup
             ' failed.
             If TxtMoneda1.Text.Length = 0 Then
-                Mensaje("No existe una cotización cargada para la fecha " & TextBox3.Text & " , por favor ingrese una")
+                Mensaje("No existe una cotización cargada para la fecha " & TextBox4.Text & " , por favor ingrese una")
             End If
         End Try
     End Sub

@@ -570,7 +570,7 @@ Partial Public Class RangoFacturasPendientesconCondicion
             importe = TxtMoneda1.Text
             TxtMoneda1.TextoSQL(TxtMoneda1.Text)
         Catch
-
+            TxtMoneda1.Text = ""
         Finally
             ' Finally also runs after a swallowed exception, so an empty rate ends in this message
             ' either way.
