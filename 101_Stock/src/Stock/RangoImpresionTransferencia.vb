@@ -511,7 +511,6 @@ Partial Public Class RangoImpresionTransferencia
                             objVentas.Insertar_reimpresion_venta(Data("CODVENTA"), UsuCodigo, EmpCodigo, SucCodigo, TextBox4.Tag, Data("NUMVENTA"))
 
                         End If
-                        Deshabilitar_Reimpresion()
                         objVentas.Deshabilitar_Reimpresion(Data("CODVENTA"), SucCodigo, TextBox4.Tag, EmpCodigo, UsuCodigo)
                     End If
                 End While
@@ -555,7 +554,6 @@ Partial Public Class RangoImpresionTransferencia
                             If funcion.Validar_Tabla("ESTADOIMPRESION", "VENTAS", "CODVENTA", Data("CODVENTA"), EmpCodigo) = 0 Then
                                 objVentas.Insertar_reimpresion_venta(Data("CODVENTA"), UsuCodigo, EmpCodigo, SucCodigo, TextBox4.Tag, Data("NUMVENTA"))
                             End If
-                            Deshabilitar_Reimpresion()
                             objVentas.Deshabilitar_Reimpresion(Data("CODVENTA"), SucCodigo, TextBox4.Tag, EmpCodigo, UsuCodigo)
                         Else
                             facturas = facturas + 1
