@@ -699,21 +699,21 @@ Partial Public Class RangoAnuladasTransferencia
 
 
         If TextBox5.Text.Trim.Length <> 0 And TextBox6.Text.Trim.Length <> 0 Then
-            If TextBox5.Text > TextBox6.Text Then
+            If sentFuncion.validacion_rango_informe(TextBox5, TextBox6) <> "0" Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox6.Focus()
                 Return (False)
             End If
         End If
         If TextBox3.Text.Trim.Length <> 0 And TextBox4.Text.Trim.Length <> 0 Then
-            If TextBox3.Text > TextBox4.Text Then
+            If sentFuncion.validacion_rango_informe(TextBox3, TextBox4) <> "0" Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox4.Focus()
                 Return (False)
             End If
         End If
         If TextBox11.Text.Trim.Length <> 0 And TextBox12.Text.Trim.Length <> 0 Then
-            If TextBox11.Text > TextBox12.Text Then
+            If sentFuncion.validacion_rango_informe(TextBox11, TextBox12) <> "0" Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox12.Focus()
                 Return (False)
