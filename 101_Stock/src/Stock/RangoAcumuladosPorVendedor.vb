@@ -324,18 +324,22 @@ Partial Public Class RangoAcumuladosPorVendedor
 
         dr = sentFuncion.lista_moneda(EmpCodigo)
         ComboBox5.Tag = "0"
+        Dim indicePrioridad As Integer = 0
         Do While dr.Read
             ComboBox5.Items.Add(dr("DESMONEDA"))
             ' Tag stays "0" when no currency has PRIORIDAD 1; when several do, the last one read
             ' wins.
-            If dr("PRIORIDAD") = 1 Then ComboBox5.Tag = dr("CODMONEDA")
+            If dr("PRIORIDAD") = 1 Then
+                ComboBox5.Tag = dr("CODMONEDA")
+                indicePrioridad = ComboBox5.Items.Count - 1
+            End If
         Loop
         dr.Close()
 
         ' With no currencies returned, index 0 does not exist and this raises. If this raises
         ' SelectedIndexChanged, that handler replaces Tag with the code looked up from the shown
-        ' description.
-        ComboBox5.SelectedIndex = 0
+        ' description, so the priority currency is the one shown.
+        ComboBox5.SelectedIndex = indicePrioridad
     End Sub
     ''' <summary>
     ''' Returns two-digit day and month and a four-digit year, separated by slashes, matching the
