@@ -86,7 +86,7 @@ Partial Public Class ProveedorTimbrado
     ''' <summary>
     ''' Reads ElriVo.xml from the folder of the executing assembly. Under configuration/Usuario, an
     ''' add entry keyed by the form name holds "1" for maximised; anything else gives Normal. Keys
-    ''' with Color1 and Color2 appended hold colour names for Color.FromName. Every add entry needs
+    ''' with Color1 and Color2 appended hold colour names for Funcion.AColor. Every add entry needs
     ''' a key attribute.
     ''' </summary>
     Private Sub Configuraciones()
@@ -110,10 +110,10 @@ Partial Public Class ProveedorTimbrado
                     End If
                 End If
                 If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    Me.TopLeftColor.Color = System.Drawing.Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    Me.BottomRightColor.Color = System.Drawing.Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next node

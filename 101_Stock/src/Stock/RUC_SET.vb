@@ -62,12 +62,12 @@ Partial Public Class RUC_SET
             If m_Nodo.Name = "add" Then
                 'Color1
                 If m_Nodo.Attributes.GetNamedItem("key").Value = Me.Name().ToString & "Color1" Then
-                    TopLeftColor.Color = Color.FromName(m_Nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(m_Nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
                 'Color2
                 If m_Nodo.Attributes.GetNamedItem("key").Value = Me.Name().ToString & "Color2" Then
-                    BottomRightColor.Color = Color.FromName(m_Nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(m_Nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next

@@ -107,11 +107,11 @@ Partial Public Class RangoAcumuladosPorVendedor
 
                 If xNode2.Attributes.GetNamedItem("key").Value = "RangoAcumuladosPorVendedorColor1" Then
 
-                    TopLeftColor.Color = Drawing.Color.FromName(xNode2.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(xNode2.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If xNode2.Attributes.GetNamedItem("key").Value = "RangoAcumuladosPorVendedorColor2" Then
 
-                    BottomRightColor.Color = Drawing.Color.FromName(xNode2.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(xNode2.Attributes.GetNamedItem("value").Value.ToString)
 
                 End If
             End If

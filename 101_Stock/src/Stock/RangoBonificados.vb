@@ -24,7 +24,7 @@ Partial Public Class RangoBonificados
         ' Repaints with the new colours. The names stored here are written back to the settings
         ' file on close.
         Me.Refresh()
-        ' For a known colour, Name gives text such as SteelBlue, which Color.FromName reads back
+        ' For a known colour, Name gives text such as SteelBlue, which Funcion.AColor reads back
         ' in Configuraciones.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
@@ -90,11 +90,11 @@ Partial Public Class RangoBonificados
                 End If
 
                 If nodo.Attributes.GetNamedItem("key").Value = "FacturaVentaColor1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
                 If nodo.Attributes.GetNamedItem("key").Value = "FacturaVentaColor2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
