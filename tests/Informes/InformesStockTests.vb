@@ -197,4 +197,18 @@ Public Class InformesStockTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Control de Antigüedad de Stock opens in the currency of priority 1 (guaraníes), not in the first
+    ''' one by name (dólares), whose rate its amounts would be divided by.
+    ''' </summary>
+    <Fact>
+    Public Sub AntiguedadDeStock_AbreEnLaMonedaDePrioridad()
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim pantalla As Form = Sesion.Pulsar("ControlDeAntigüedadDeStockToolStripMenuItem")
+            Assert.Equal("GUARANIES", pantalla.Controls.Find("ComboBox2", True).Single.Text)
+            pantalla.Close()
+        End Using
+    End Sub
+
 End Class
