@@ -78,11 +78,11 @@ Partial Public Class RangoCobranzasMesAnterior
                     End If
                 End If
                 If oNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    ' The colour is stored by its Color.Name and read back with Color.FromName.
-                    TopLeftColor.Color = Color.FromName(oNode.Attributes.GetNamedItem("value").Value.ToString)
+                    ' The colour is stored by its Color.Name and read back with Funcion.AColor.
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(oNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If oNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = Color.FromName(oNode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(oNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next

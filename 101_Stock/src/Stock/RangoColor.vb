@@ -243,7 +243,7 @@ Partial Public Class RangoColor
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
         ' Color1 and Color2 are filled only here, and RangoColor_Closing writes them back to the
-        ' settings file. The names are read back with Color.FromName in Configuraciones.
+        ' settings file. The names are read back with Funcion.AColor in Configuraciones.
         Color1 = TopLeftColor.Color.Name.ToString()
         Color2 = BottomRightColor.Color.Name.ToString()
     End Sub
@@ -300,10 +300,10 @@ Partial Public Class RangoColor
                     End If
                 End If
                 If xNodox.Attributes.GetNamedItem("key").Value = "RangoColorColor1" Then
-                    Me.TopLeftColor.Color = Color.FromName(xNodox.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(xNodox.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If xNodox.Attributes.GetNamedItem("key").Value = "RangoColorColor2" Then
-                    Me.BottomRightColor.Color = Color.FromName(xNodox.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(xNodox.Attributes.GetNamedItem("value").Value.ToString)
 
                 End If
             End If
