@@ -26,8 +26,8 @@ Partial Public Class RangoCobranzasMesAnterior
     Dim Color2 As String
 
     ''' <summary>
-    ''' Only BottomRightColor raises this, but both names are taken here. _Closing writes Color1 and
-    ''' Color2 back.
+    ''' Only BottomRightColor raises this, but both names are taken here. _Closing also takes them
+    ''' from the current colours before writing Color1 and Color2 back.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged
         Me.Refresh()
@@ -89,6 +89,8 @@ Partial Public Class RangoCobranzasMesAnterior
     End Sub
 
     Private Sub _Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
         Dim oAsm As Reflection.Assembly = Reflection.Assembly.GetExecutingAssembly()
         Dim sAsmLocation As String = oAsm.Location
         Dim sDirectory As String = sAsmLocation
