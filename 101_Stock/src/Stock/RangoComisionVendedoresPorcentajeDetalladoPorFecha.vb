@@ -419,7 +419,7 @@ Partial Public Class RangoComisionVendedoresPorcentajeDetalladoPorFecha
         If InStr(permitidos, Chr(KeyAscii), CompareMethod.Text) = 0 Then
             KeyAscii = 0
         End If
-        If KeyAscii <> Keys.Back And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) And e.KeyChar <> "/" Then
+        If KeyAscii <> 0 And KeyAscii <> Keys.Enter And KeyAscii <> Keys.Back And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) And e.KeyChar <> "/" Then
             TextBox13.AppendText("/")
         End If
         If KeyAscii = Keys.Enter Then
