@@ -294,14 +294,16 @@ Partial Public Class PagoComisionVendedoresPorcentajeResumenPorCobros
         ' Tag stays "0" unless some row has PRIORIDAD 1; with several such rows the last one read
         ' wins.
         ComboBox5.Tag = "0"
+        Dim indice As Integer = 0
         While dr.Read
-            ComboBox5.Items.Add(dr("DESMONEDA"))
+            Dim pos As Integer = ComboBox5.Items.Add(dr("DESMONEDA"))
             If dr("PRIORIDAD") = 1 Then
                 ComboBox5.Tag = dr("CODMONEDA")
+                indice = pos
             End If
         End While
-
-        ComboBox5.SelectedIndex = 0
+        dr.Close()
+        ComboBox5.SelectedIndex = indice
     End Sub
 
     Private Function funFecha() As String

@@ -259,15 +259,17 @@ Partial Public Class RangoComisionVendedoresPorcentajeDetalladoPorFecha
     Private Sub cargarcombobox5()
         dr = sentFuncion.lista_moneda(EmpCodigo)
         ComboBox5.Tag = "0"
+        Dim indice As Integer = 0
         Do While dr.Read()
-            ComboBox5.Items.Add(dr("DESMONEDA"))
+            Dim pos As Integer = ComboBox5.Items.Add(dr("DESMONEDA"))
             If dr("PRIORIDAD") = 1 Then
                 ComboBox5.Tag = dr("CODMONEDA")
+                indice = pos
             End If
         Loop
         dr.Close()
-        ' This raises SelectedIndexChanged, which replaces Tag by looking up the text of item 0.
-        ComboBox5.SelectedIndex = 0
+        ' This raises SelectedIndexChanged, which sets Tag again from the text of the selected item.
+        ComboBox5.SelectedIndex = indice
         MonedaCotizacion()
     End Sub
     ''' <summary>
