@@ -97,10 +97,10 @@ Partial Public Class RangoMovimientoOrdenCompra
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If nodoConfig.Attributes.GetNamedItem("key").Value = "RangoControlCargaOrdenesCompraColor1" Then
+                If nodoConfig.Attributes.GetNamedItem("key").Value = "RangoMovimientoOrdenCompraColor1" Then
                     TopLeftColor.Color = Color.FromName(nodoConfig.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If nodoConfig.Attributes.GetNamedItem("key").Value = "RangoControlCargaOrdenesCompraColor2" Then
+                If nodoConfig.Attributes.GetNamedItem("key").Value = "RangoMovimientoOrdenCompraColor2" Then
                     BottomRightColor.Color = Color.FromName(nodoConfig.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
