@@ -746,7 +746,7 @@ Partial Public Class RangoMovimientoOrdenCompra
             Case "NINGUNO"
                 orden = ""
         End Select
-        If CheckBox1.Checked Then
+        If CheckBox1.Checked And orden <> "" Then
             orden = orden & " DESC "
         End If
     End Sub
