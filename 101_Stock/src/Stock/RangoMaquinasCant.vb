@@ -90,10 +90,10 @@ Partial Public Class RangoMaquinasCant
                     End If
                 End If
                 If NodoEmpr.Attributes.GetNamedItem("key").Value = Me.Name.ToString() + "Color1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(NodoEmpr.Attributes.GetNamedItem("value").Value.ToString())
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(NodoEmpr.Attributes.GetNamedItem("value").Value.ToString())
                 End If
                 If NodoEmpr.Attributes.GetNamedItem("key").Value = Me.Name.ToString() + "Color2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(NodoEmpr.Attributes.GetNamedItem("value").Value.ToString())
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(NodoEmpr.Attributes.GetNamedItem("value").Value.ToString())
                 End If
             End If
         Next NodoEmpr

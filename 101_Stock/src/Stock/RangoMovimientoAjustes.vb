@@ -26,7 +26,7 @@ Partial Public Class RangoMovimientoAjustes
         ' automatically redraws.
         Me.Refresh()
         ' The names are kept for MovimientoAjustes_Closing, which writes them to the settings
-        ' file. Configuraciones restores them with Color.FromName.
+        ' file. Configuraciones restores them with Funcion.AColor.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -85,10 +85,10 @@ Partial Public Class RangoMovimientoAjustes
                     End If
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoMovimientoAjustesColor1" Then
-                    TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoMovimientoAjustesColor2" Then
-                    BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next

@@ -93,12 +93,10 @@ Partial Public Class RangoMovimientoDevolucionCompras
                     End If
                 End If
                 If ChildNode.Attributes.GetNamedItem("key").Value = "RangoMovimientoDevolucionComprasColor1" Then
-                    ' For a name it does not know, Color.FromName gives a color whose ARGB value
-                    ' is 0.
-                    TopLeftColor.Color = Color.FromName(ChildNode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(ChildNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If ChildNode.Attributes.GetNamedItem("key").Value = "RangoMovimientoDevolucionComprasColor2" Then
-                    BottomRightColor.Color = Color.FromName(ChildNode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(ChildNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next

@@ -28,8 +28,8 @@ Partial Public Class RangoMovimientoInventario
     Dim candecimales As Integer
     ''' <summary>
     ''' Color1 and Color2 are what the Closing handler writes back to MovimientoInventarioColor1 and
-    ''' MovimientoInventarioColor2. Configuraciones reads them back with Color.FromName, so the
-    ''' stored value is a colour name.
+    ''' MovimientoInventarioColor2. Configuraciones reads them back with Funcion.AColor, so the
+    ''' stored value is a colour name or its hex ARGB value.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged, TopLeftColor.ColorChanged
         Refresh()
@@ -91,11 +91,11 @@ Partial Public Class RangoMovimientoInventario
                 End If
 
                 If nodo.Attributes.GetNamedItem("key").Value = "MovimientoInventarioColor1" Then
-                    TopLeftColor.Color = Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
                 If nodo.Attributes.GetNamedItem("key").Value = "MovimientoInventarioColor2" Then
-                    BottomRightColor.Color = Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next

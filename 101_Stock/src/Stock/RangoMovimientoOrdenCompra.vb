@@ -38,7 +38,7 @@ Partial Public Class RangoMovimientoOrdenCompra
     Dim canDecimales As Integer
     ''' <summary>
     ''' Refresh repaints the gradient with the new colour. The names are stored so that
-    ''' Color.FromName can read them back on the next load.
+    ''' Funcion.AColor can read them back on the next load.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged, TopLeftColor.ColorChanged
         Refresh()
@@ -98,10 +98,10 @@ Partial Public Class RangoMovimientoOrdenCompra
                     End If
                 End If
                 If nodoConfig.Attributes.GetNamedItem("key").Value = "RangoMovimientoOrdenCompraColor1" Then
-                    TopLeftColor.Color = Color.FromName(nodoConfig.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodoConfig.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodoConfig.Attributes.GetNamedItem("key").Value = "RangoMovimientoOrdenCompraColor2" Then
-                    BottomRightColor.Color = Color.FromName(nodoConfig.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodoConfig.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next

@@ -86,10 +86,10 @@ Partial Public Class RangoMovimientoPedidoImportacion
                     End If
                 End If
                 If elemento.Attributes.GetNamedItem("key").Value = "RangoMovimientoOrdenCompraColor1" Then
-                    TopLeftColor.Color = Color.FromName(elemento.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(elemento.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If elemento.Attributes.GetNamedItem("key").Value = "RangoMovimientoOrdenCompraColor2" Then
-                    BottomRightColor.Color = Color.FromName(elemento.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(elemento.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next

@@ -98,11 +98,11 @@ Partial Public Class RangoMovimientoProductosPresupuestos
                     End If
                 End If
                 If xmln3.Attributes.GetNamedItem("key").Value = "MovimientoProductosPresupuestoColor1" Then
-                    ' The colour is read back with Color.FromName, using the name stored on close.
-                    TopLeftColor.Color = Color.FromName(xmln3.Attributes.GetNamedItem("value").Value.ToString)
+                    ' The colour is read back with Funcion.AColor, using the name stored on close.
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(xmln3.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If xmln3.Attributes.GetNamedItem("key").Value = "MovimientoProductosPresupuestoColor2" Then
-                    BottomRightColor.Color = Color.FromName(xmln3.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(xmln3.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next

@@ -24,8 +24,7 @@ Partial Public Class RangoMovimientoRecepcion
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, _
         BottomRightColor.ColorChanged
         Me.Refresh()
-        ' Color.Name is stored so Color.FromName can restore it. Only named colors come back
-        ' unchanged.
+        ' Color.Name is stored so Funcion.AColor can restore it.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -89,10 +88,10 @@ Partial Public Class RangoMovimientoRecepcion
                 If node.Attributes.GetNamedItem("key").Value = "RangoMovimientoRecepcionColor1" Then
                     ' Setting the color raises ColorChanged, which also records the name in
                     ' Color1/Color2.
-                    TopLeftColor.Color = System.Drawing.Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If node.Attributes.GetNamedItem("key").Value = "RangoMovimientoRecepcionColor2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next

@@ -23,7 +23,7 @@ Partial Public Class RangoMovimientoVentas
 
     ''' <summary>
     ''' Repaints with the new colours and keeps their names. The Closing handler writes these names
-    ''' back for Configuraciones to rebuild with Color.FromName.
+    ''' back for Configuraciones to rebuild with Funcion.AColor.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged, TopLeftColor.ColorChanged
         Me.Refresh()
@@ -84,10 +84,10 @@ Partial Public Class RangoMovimientoVentas
                     End If
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoMovimientoVentasColor1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoMovimientoVentasColor2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
 

@@ -89,12 +89,10 @@ Partial Public Class RangoMovimientosExtraordinarios
                     End If
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "MovimientosExtraordinariosColor1" Then
-                    ' Colours are stored by Color.Name, so only named colours come back as picked
-                    ' through Color.FromName.
-                    TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "MovimientosExtraordinariosColor2" Then
-                    BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
