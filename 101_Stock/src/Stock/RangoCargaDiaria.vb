@@ -676,7 +676,7 @@ Partial Public Class RangoCargaDiaria
         End If
 
         If dKeyAscii = 42 Then
-            Mensaje(Fecha1.Mensaje, Nothing)
+            Mensaje(Fecha2.Mensaje, Nothing)
         End If
     End Sub
 

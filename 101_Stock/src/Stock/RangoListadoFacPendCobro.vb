@@ -676,7 +676,7 @@ Partial Public Class RangoListadoFacPendCobro
     Private Sub TextBox6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox6.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                Me.TextBox11.Focus()
+                Me.TextBox12.Focus()
                 e.Handled = True
             Case Keys.Down
                 Me.TextBox5.Focus()
