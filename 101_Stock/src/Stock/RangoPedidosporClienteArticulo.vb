@@ -519,8 +519,8 @@ Partial Public Class RangoPedidosporClienteArticulo
 
     ''' <summary>
     ''' Accepts only digits, "/", Backspace, Enter and "*". A slash is appended before the key when
-    ''' the text is 2 or 5 characters long, so typing 0,5,0,3 gives "05/03". Backspace is exempt so
-    ''' deleting does not add slashes. "*" fills in today's date.
+    ''' the text is 2 or 5 characters long, so typing 0,5,0,3 gives "05/03". Backspace and "/" are exempt so
+    ''' deleting or typing the slash does not add another. "*" fills in today's date.
     ''' </summary>
     Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox2.KeyPress
         Dim keySep As [String]
@@ -531,7 +531,7 @@ Partial Public Class RangoPedidosporClienteArticulo
         Else
             ' The slash goes in before the typed character is inserted, because KeyPress runs
             ' ahead of the edit.
-            If keyAscii <> 8 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
+            If keyAscii <> 8 And keyAscii <> 47 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
                 TextBox2.AppendText("/")
             End If
             If keyAscii = 13 Then
@@ -556,7 +556,7 @@ Partial Public Class RangoPedidosporClienteArticulo
         If InStr(keySep, Chr(keyAscii)) = 0 Then
             keyAscii = 0
         Else
-            If keyAscii <> 8 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
+            If keyAscii <> 8 And keyAscii <> 47 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
                 TextBox13.AppendText("/")
             End If
             If keyAscii = 13 Then
