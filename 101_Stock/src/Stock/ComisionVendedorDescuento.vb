@@ -260,18 +260,22 @@ Partial Public Class ComisionVendedorDescuento
     End Sub
     ''' <summary>
     ''' The Tag defaults to "0" and then holds CODMONEDA of the row with PRIORIDAD 1; if several
-    ''' rows have it, the last one read wins. SelectedIndex 0 throws when the query returns no rows.
+    ''' rows have it, the last one read wins, and it is the row selected. Selecting throws when the
+    ''' query returns no rows.
     ''' </summary>
     Private Sub cargarcombobox5()
         dr = sentFuncion.lista_moneda(EmpCodigo)
         ComboBox5.Tag = "0"
+        Dim indice As Integer = 0
         While dr.Read()
-            ComboBox5.Items.Add(dr.Item("DESMONEDA"))
+            Dim pos As Integer = ComboBox5.Items.Add(dr.Item("DESMONEDA"))
             If dr.Item("PRIORIDAD") = 1 Then
                 ComboBox5.Tag = dr.Item("CODMONEDA")
+                indice = pos
             End If
         End While
-        ComboBox5.SelectedIndex = 0
+        dr.Close()
+        ComboBox5.SelectedIndex = indice
     End Sub
     ''' <summary>
     ''' Builds a slash-separated date with a two-digit day and month and a four-digit year. That is

@@ -297,16 +297,18 @@ Partial Public Class ProcesoActualizacionDeClientesInactivos
         dr = sentFuncion.lista_moneda(EmpCodigo)
 
         ComboBox5.Tag = "0"
+        Dim indice As Integer = 0
         While dr.Read
-            ComboBox5.Items.Add(dr("DESMONEDA"))
+            Dim pos As Integer = ComboBox5.Items.Add(dr("DESMONEDA"))
             If dr("PRIORIDAD") = 1 Then
                 ComboBox5.Tag = dr("CODMONEDA")
+                indice = pos
             End If
         End While
-        ' Going from -1 to 0 raises SelectedIndexChanged. That handler replaces the PRIORIDAD 1
-        ' code in Tag with the code of the first listed currency and recomputes the decimals. The
-        ' table must return at least one row, or this index is out of range.
-        ComboBox5.SelectedIndex = 0
+        ' Going from -1 to the PRIORIDAD 1 currency (or the first) raises SelectedIndexChanged,
+        ' which looks its code up again and recomputes the decimals. The table must return at
+        ' least one row, or this index is out of range.
+        ComboBox5.SelectedIndex = indice
         dr.Close()
 
     End Sub

@@ -296,13 +296,15 @@ Partial Public Class ProcesoActualizacionLimiteCredito
     Private Sub cargarcombobox5()
         dr = sentFuncion.lista_moneda(Principal.EmpCodigo)
         ComboBox5.Tag = "0"
+        Dim indice As Integer = 0
         While dr.Read = True
-            ComboBox5.Items.Add(dr("DESMONEDA"))
+            Dim pos As Integer = ComboBox5.Items.Add(dr("DESMONEDA"))
             If dr("PRIORIDAD") = 1 Then
                 ComboBox5.Tag = dr("CODMONEDA")
+                indice = pos
             End If
         End While
-        ComboBox5.SelectedIndex = 0
+        ComboBox5.SelectedIndex = indice
         dr.Close()
     End Sub
     Public Sub buscar_tabla(ByVal nombre_tabla As String, _

@@ -246,18 +246,21 @@ Partial Public Class RangoCobranzasVendedorVenta
     Private Sub cargarcombobox5()
         dr = sentFuncion.lista_moneda(EmpCodigo)
         ComboBox5.Tag = "0"
+        Dim indice As Integer = 0
         Do While dr.Read
-            ComboBox5.Items.Add(dr.Item("DESMONEDA"))
+            Dim pos As Integer = ComboBox5.Items.Add(dr.Item("DESMONEDA"))
             ' Tag keeps the code of the last row with PRIORIDAD 1, and stays "0" when no row has
             ' it.
             If dr("PRIORIDAD") = 1 Then
                 ComboBox5.Tag = dr.Item("CODMONEDA")
+                indice = pos
             End If
         Loop
+        dr.Close()
         ' Setting the index raises SelectedIndexChanged, whose handler reassigns Tag from the
         ' selected description and refreshes decimals and rate. With no rows from lista_moneda
         ' this line throws.
-        ComboBox5.SelectedIndex = 0
+        ComboBox5.SelectedIndex = indice
     End Sub
     Private Function funFecha() As String
         Dim fecha As String

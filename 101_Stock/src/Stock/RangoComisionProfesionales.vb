@@ -233,17 +233,19 @@ Partial Public Class RangoComisionProfesionales
         dr = sentFuncion.lista_moneda(EmpCodigo)
         ' Tag stays "0" when no currency has PRIORIDAD 1. If several do, the last one read wins.
         ComboBox5.Tag = "0"
+        Dim indice As Integer = 0
         While dr.Read
-            ComboBox5.Items.Add(dr.Item("DESMONEDA"))
+            Dim pos As Integer = ComboBox5.Items.Add(dr.Item("DESMONEDA"))
             If dr.Item("PRIORIDAD") = 1 Then
                 ComboBox5.Tag = dr.Item("CODMONEDA")
+                indice = pos
             End If
         End While
         dr.Close()
-        ' Choosing index 0 after Clear can raise ComboBox5_SelectedIndexChanged, which replaces
+        ' Choosing the index after Clear can raise ComboBox5_SelectedIndexChanged, which replaces
         ' Tag with the code found for that item's description. With no currencies, this line
         ' throws.
-        ComboBox5.SelectedIndex = 0
+        ComboBox5.SelectedIndex = indice
         MonedaCotizacion()
     End Sub
     Private Function funFecha() As String

@@ -332,15 +332,18 @@ Partial Public Class RangoPedidosporArticulo
         ' text. Tag keeps the CODMONEDA of the last row with PRIORIDAD 1, or "0" when no row has
         ' it.
         ComboBox2.Tag = "0"
+        Dim indice As Integer = 0
 
         While dr.Read() = True
-            Me.ComboBox2.Items.Add(dr.Item("DESMONEDA"))
+            Dim pos As Integer = Me.ComboBox2.Items.Add(dr.Item("DESMONEDA"))
             If dr.Item("PRIORIDAD") = 1 Then
                 ComboBox2.Tag = dr.Item("CODMONEDA")
+                indice = pos
             End If
         End While
-        ' Selecting index 0 needs at least one currency row; with none, this assignment throws.
-        ComboBox2.SelectedIndex = 0
+        dr.Close()
+        ' Selecting needs at least one currency row; with none, this assignment throws.
+        ComboBox2.SelectedIndex = indice
     End Sub
     Private Sub MonedaCotizacion()
         Try

@@ -327,13 +327,16 @@ Partial Public Class RangoPedidosporClienteArticulo
     Private Sub cargarcombobox2()
         dr = sentFuncion.lista_moneda(EmpCodigo)
         ComboBox2.Tag = "0"
+        Dim indice As Integer = 0
         Do While dr.Read()
-            Me.ComboBox2.Items.Add(dr("DESMONEDA"))
+            Dim pos As Integer = Me.ComboBox2.Items.Add(dr("DESMONEDA"))
             If dr("PRIORIDAD") = 1 Then
                 ComboBox2.Tag = dr("CODMONEDA")
+                indice = pos
             End If
         Loop
-        Me.ComboBox2.SelectedIndex = 0
+        dr.Close()
+        Me.ComboBox2.SelectedIndex = indice
     End Sub
 
     ''' <summary>
