@@ -1310,9 +1310,6 @@ Partial Public Class RangoExportacionTicket
 
     End Sub
 
-    Private Sub Deshabilitar_Reexportacion()
-        objVentas.Deshabilitar_Reexportacion(Val(TextBox1.Text), SucCodigo, TextBox4.Tag, EmpCodigo, UsuCodigo)
-    End Sub
     Private Sub cmdimpgiros_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdimpgiros.Click
         If Validaciones() Then
             condicion = ArmarCondicion()

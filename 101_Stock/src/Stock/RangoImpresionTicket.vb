@@ -1299,14 +1299,6 @@ Partial Public Class RangoImpresionTicket
         If Key = 0 Then e.Handled = True
     End Sub
 
-    ''' <summary>
-    ''' Val reads the leading digits of the typed branch number, for example Val("12A") = 12. Text
-    ''' that does not start with a digit gives 0.
-    ''' </summary>
-    Private Sub Deshabilitar_Reimpresion()
-        sentVentas.Deshabilitar_Reimpresion(Val(TextBox1.Text), SucCodigo, TextBox4.Tag, EmpCodigo, UsuCodigo)
-    End Sub
-
     Private Sub cmdimpgiros_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdimpgiros.Click
         If Validaciones() Then
             condicion = ArmarCondicion()

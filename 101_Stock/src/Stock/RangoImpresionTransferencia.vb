@@ -681,9 +681,6 @@ Partial Public Class RangoImpresionTransferencia
         If Tecla = 0 Then e.Handled = True
     End Sub
 
-    Private Sub Deshabilitar_Reimpresion()
-        objVentas.Deshabilitar_Reimpresion(Val(TextBox1.Text), SucCodigo, TextBox4.Tag, EmpCodigo, UsuCodigo)
-    End Sub
 
     Private Sub cmdimpgiros_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdimpgiros.Click
         If Validaciones() = True Then
