@@ -75,23 +75,14 @@ Partial Public Class PlanillaOrdenTrabajoExcel
                 End If
 
                 If ElementoXML.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    Me.TopLeftColor.Color = LeerColor(ElementoXML.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(ElementoXML.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If ElementoXML.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    Me.BottomRightColor.Color = LeerColor(ElementoXML.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(ElementoXML.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
-
-    Private Function LeerColor(ByVal Nombre As String) As Color
-        Dim C As Color = Color.FromName(Nombre)
-        Dim Argb As Integer
-        If Not C.IsKnownColor AndAlso Integer.TryParse(Nombre, Globalization.NumberStyles.HexNumber, Nothing, Argb) Then
-            C = Color.FromArgb(Argb)
-        End If
-        Return C
-    End Function
 
     Private Sub _Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         'Configuraciones del form

@@ -32,7 +32,7 @@ Partial Public Class ProduccionDesdeVentas
         ' are updated is harmless.
         Me.Refresh()
         ' This name is what _Closing saves and what Configuraciones later turns back into a
-        ' colour with ColorDesdeNombre.
+        ' colour with Funcion.AColor.
         color1 = TopLeftColor.Color.Name.ToString
         color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -129,28 +129,17 @@ Partial Public Class ProduccionDesdeVentas
                 If miElem.Attributes().GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
                     ' A name that is not a known colour is read as the hexadecimal ARGB that
                     ' Color.Name gives; with no matching key the designer default stays.
-                    Me.TopLeftColor.Color = ColorDesdeNombre(miElem.Attributes().GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(miElem.Attributes().GetNamedItem("value").Value.ToString)
                     color1 = Me.TopLeftColor.Color.Name.ToString
                 End If
                 If miElem.Attributes().GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    Me.BottomRightColor.Color = ColorDesdeNombre(miElem.Attributes().GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(miElem.Attributes().GetNamedItem("value").Value.ToString)
                     color2 = Me.BottomRightColor.Color.Name.ToString
                 End If
             End If
         Next
 
     End Sub
-
-    Private Function ColorDesdeNombre(ByVal nombre As String) As System.Drawing.Color
-        Dim c As System.Drawing.Color = System.Drawing.Color.FromName(nombre)
-        If Not c.IsKnownColor Then
-            Try
-                c = System.Drawing.Color.FromArgb(Convert.ToInt32(nombre, 16))
-            Catch
-            End Try
-        End If
-        Return c
-    End Function
 
 
     Private Sub _Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing

@@ -19,7 +19,7 @@ Partial Public Class ProductoMasivo
         Me.Refresh()
 
         ' Colours are kept by name so that _Closing can write them to the settings file and
-        ' Configuraciones can rebuild them with ColorDesdeNombre.
+        ' Configuraciones can rebuild them with Funcion.AColor.
         Color1 = TopLeftColor.Color.Name.ToString()
         Color2 = BottomRightColor.Color.Name.ToString()
     End Sub
@@ -88,12 +88,12 @@ Partial Public Class ProductoMasivo
                 End If
 
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    Me.TopLeftColor.Color = ColorDesdeNombre(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                     Color1 = Me.TopLeftColor.Color.Name.ToString
                 End If
 
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    Me.BottomRightColor.Color = ColorDesdeNombre(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                     Color2 = Me.BottomRightColor.Color.Name.ToString
                 End If
 
@@ -102,15 +102,6 @@ Partial Public Class ProductoMasivo
         Next
 
     End Sub
-
-    Private Function ColorDesdeNombre(ByVal nombre As String) As Color
-        Dim c As Color = Color.FromName(nombre)
-        Dim argb As Integer
-        If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
-            c = Color.FromArgb(argb)
-        End If
-        Return c
-    End Function
 
     ''' <summary>
     ''' Only entries that already exist in the file are updated; none are created, and the whole

@@ -83,12 +83,12 @@ Partial Public Class ProductosVariacionPrecio
         End If
 
         If xmlNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-          Me.TopLeftColor.Color = ColorDesdeNombre(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
+          Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
           Color1 = Me.TopLeftColor.Color.Name.ToString
         End If
 
         If xmlNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-          Me.BottomRightColor.Color = ColorDesdeNombre(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
+          Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
           Color2 = Me.BottomRightColor.Color.Name.ToString
         End If
       End If
@@ -96,15 +96,6 @@ Partial Public Class ProductosVariacionPrecio
     Next
 
   End Sub
-
-  Private Function ColorDesdeNombre(ByVal nombre As String) As Color
-    Dim c As Color = Color.FromName(nombre)
-    Dim argb As Integer
-    If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
-      c = Color.FromArgb(argb)
-    End If
-    Return c
-  End Function
 
   Private Sub _Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles MyBase.Closing
     Dim MyAssembly As Reflection.Assembly

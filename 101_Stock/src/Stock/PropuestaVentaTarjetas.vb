@@ -23,7 +23,7 @@ Partial Public Class PropuestaVentaTarjetas
     Private Sub ColorChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
         ' Stores the colour by name so it can be written to the settings file on closing and
-        ' rebuilt by ColorDesdeNombre.
+        ' rebuilt by Funcion.AColor.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -78,23 +78,14 @@ Partial Public Class PropuestaVentaTarjetas
                     End If
                 End If
                 If objXmlNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    Me.TopLeftColor.Color = ColorDesdeNombre(objXmlNode.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(objXmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If objXmlNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    Me.BottomRightColor.Color = ColorDesdeNombre(objXmlNode.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(objXmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
-
-    Private Function ColorDesdeNombre(ByVal nombre As String) As System.Drawing.Color
-        Dim c As System.Drawing.Color = System.Drawing.Color.FromName(nombre)
-        Dim argb As Integer
-        If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, System.Globalization.NumberStyles.HexNumber, System.Globalization.CultureInfo.InvariantCulture, argb) Then
-            Return System.Drawing.Color.FromArgb(argb)
-        End If
-        Return c
-    End Function
 #Region "Guardar Configuracion"
     ''' <summary>
     ''' Updates only entries that already exist in the file; a missing key is not added. The whole

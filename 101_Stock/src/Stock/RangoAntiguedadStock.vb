@@ -118,26 +118,17 @@ Partial Public Class RangoAntiguedadStock
                 End If
                 If clieTam.Value = "RangoAntiguedadStockColor1" Then
                     Dim tam As XmlAttribute = nodeCursor.Attributes.GetNamedItem("value")
-                    ' ColorDesdeNombre reads both name forms that ColorChanged stores from
+                    ' Funcion.AColor reads both name forms that ColorChanged stores from
                     ' Color.Name: a colour name or an ARGB hex value.
-                    Me.TopLeftColor.Color = ColorDesdeNombre(tam.Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(tam.Value.ToString)
                 End If
                 If clieTam.Value = "RangoAntiguedadStockColor2" Then
                     Dim tam As XmlAttribute = nodeCursor.Attributes.GetNamedItem("value")
-                    Me.BottomRightColor.Color = ColorDesdeNombre(tam.Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(tam.Value.ToString)
                 End If
             End If
         Next
     End Sub
-
-    Private Function ColorDesdeNombre(ByVal nombre As String) As Color
-        Dim c As Color = Color.FromName(nombre)
-        Dim argb As Integer
-        If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
-            Return Color.FromArgb(argb)
-        End If
-        Return c
-    End Function
 
     ''' <summary>
     ''' Only entries already present in the file are updated. A missing key is not created, and a

@@ -70,14 +70,6 @@ Partial Public Class RangoAnuladasTransferencia
         Me.Refresh()
     End Sub
 
-    Private Function ColorDesdeNombre(ByVal nombre As String) As Color
-        Dim c As Color = Color.FromName(nombre)
-        If c.IsKnownColor Then Return c
-        Dim argb As Integer
-        If Integer.TryParse(nombre, System.Globalization.NumberStyles.HexNumber, Nothing, argb) Then Return Color.FromArgb(argb)
-        Return c
-    End Function
-
     Public Sub Configuraciones()
 
         Dim indice As XmlNode
@@ -110,11 +102,11 @@ Partial Public Class RangoAnuladasTransferencia
                 If indice.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor1" Then
                     ' Color.FromName does not throw on an unknown name; it returns a non-named
                     ' colour with ARGB value 0. A custom colour's Name, stored by ColorChanged, is
-                    ' its hex ARGB text, which ColorDesdeNombre reads back as that colour.
-                    TopLeftColor.Color = ColorDesdeNombre(indice.Attributes.GetNamedItem("value").Value.ToString)
+                    ' its hex ARGB text, which Funcion.AColor reads back as that colour.
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(indice.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If indice.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor2" Then
-                    BottomRightColor.Color = ColorDesdeNombre(indice.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(indice.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next

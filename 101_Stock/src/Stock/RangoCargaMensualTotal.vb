@@ -80,33 +80,17 @@ Partial Public Class RangoCargaMensualTotal
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
                     ' Colours are stored as Color.Name: a known colour name, or the hex ARGB
-                    ' value for other colours. LeerColor reads both back.
-                    TopLeftColor.Color = LeerColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    ' value for other colours. Funcion.AColor reads both back.
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    BottomRightColor.Color = LeerColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
-
-    ''' <summary>
-    ''' Rebuilds a stored colour from a known colour name or from the hex ARGB value that
-    ''' Color.Name gives for other colours.
-    ''' </summary>
-    Private Function LeerColor(ByVal valor As String) As Color
-        Dim c As Color = Color.FromName(valor)
-        If Not c.IsKnownColor Then
-            Try
-                c = Color.FromArgb(Convert.ToInt32(valor, 16))
-            Catch
-                ' Not a hex value; keep the FromName result.
-            End Try
-        End If
-        Return c
-    End Function
 
     ''' <summary>
     ''' Writes back the same three keys that Configuraciones reads. It only updates entries that

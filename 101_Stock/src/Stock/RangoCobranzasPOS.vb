@@ -90,9 +90,9 @@ Partial Public Class RangoCobranzasPOS
                     End If
                 End If
 
-                ' LeerColor reads both the colour names and the hex ARGB names written by ColorChanged.
-                If myNode.Attributes.GetNamedItem("key").Value = "RangoCobranzasPOSColor1" Then Me.TopLeftColor.Color = LeerColor(myNode.Attributes.GetNamedItem("value").Value.ToString)
-                If myNode.Attributes.GetNamedItem("key").Value = "RangoCobranzasPOSColor2" Then Me.BottomRightColor.Color = LeerColor(myNode.Attributes.GetNamedItem("value").Value.ToString)
+                ' Funcion.AColor reads both the colour names and the hex ARGB names written by ColorChanged.
+                If myNode.Attributes.GetNamedItem("key").Value = "RangoCobranzasPOSColor1" Then Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(myNode.Attributes.GetNamedItem("value").Value.ToString)
+                If myNode.Attributes.GetNamedItem("key").Value = "RangoCobranzasPOSColor2" Then Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(myNode.Attributes.GetNamedItem("value").Value.ToString)
 
             End If
         Next
@@ -643,16 +643,6 @@ Partial Public Class RangoCobranzasPOS
     ''' </summary>
     Private Function SinComillas(ByVal valor As String) As String
         Return valor.Replace("'", "''")
-    End Function
-
-    Private Function LeerColor(ByVal valor As String) As Color
-        Dim c As Color = Color.FromName(valor)
-        If c.IsKnownColor Then Return c
-        Try
-            Return Color.FromArgb(Convert.ToInt32(valor, 16))
-        Catch
-            Return c
-        End Try
     End Function
 
 End Class

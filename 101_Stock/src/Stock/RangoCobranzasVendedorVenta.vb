@@ -34,19 +34,11 @@ Partial Public Class RangoCobranzasVendedorVenta
 
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
-        ' Color.Name is what the Closing handler writes back, and LeerColor reads it on the
+        ' Color.Name is what the Closing handler writes back, and Funcion.AColor reads it on the
         ' next load.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
-    Private Function LeerColor(ByVal valor As String) As Color
-        Dim c As Color = Color.FromName(valor)
-        Dim argb As Integer
-        If Not c.IsKnownColor AndAlso Integer.TryParse(valor, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
-            Return Color.FromArgb(argb)
-        End If
-        Return c
-    End Function
     Protected Overrides Sub OnPaintBackground(ByVal e As PaintEventArgs)
         Dim Brush As Brush
         Try
@@ -95,10 +87,10 @@ Partial Public Class RangoCobranzasVendedorVenta
                     End If
                 End If
                 If node.Attributes.GetNamedItem("key").Value = "RangoCobranzasVendedorVentaColor1" Then
-                    TopLeftColor.Color = LeerColor(node.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If node.Attributes.GetNamedItem("key").Value = "RangoCobranzasVendedorVentaColor2" Then
-                    BottomRightColor.Color = LeerColor(node.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next node

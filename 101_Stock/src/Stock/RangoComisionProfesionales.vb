@@ -52,14 +52,6 @@ Partial Public Class RangoComisionProfesionales
         Me.Refresh()
     End Sub
 
-    Private Function ColorDesdeNombre(ByVal nombre As String) As Color
-        Dim c As Color = Color.FromName(nombre)
-        If c.IsKnownColor Then Return c
-        Dim argb As Integer
-        If Integer.TryParse(nombre, System.Globalization.NumberStyles.HexNumber, Nothing, argb) Then Return Color.FromArgb(argb)
-        Return c
-    End Function
-
     Public Sub Configuraciones()
         Dim dl As Assembly
         Dim sacarPath As String
@@ -84,10 +76,10 @@ Partial Public Class RangoComisionProfesionales
                     End If
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoComisionProfesionalesColor1" Then
-                    TopLeftColor.Color = ColorDesdeNombre(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoComisionProfesionalesColor2" Then
-                    BottomRightColor.Color = ColorDesdeNombre(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If

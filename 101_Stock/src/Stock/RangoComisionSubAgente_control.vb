@@ -86,25 +86,14 @@ Partial Public Class RangoComisionSubAgente_control
                     End If
                 End If
                 If xNodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = ColorGuardado(xNodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(xNodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If xNodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = ColorGuardado(xNodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(xNodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
-
-    ''' <summary>
-    ''' Turns a saved colour name back into a colour. A colour without a predefined name is saved
-    ''' as its ARGB value in hex, so that form is read back as ARGB.
-    ''' </summary>
-    Private Function ColorGuardado(ByVal valor As String) As Color
-        Dim c As Color = Color.FromName(valor)
-        Dim argb As Integer
-        If Not c.IsKnownColor AndAlso Integer.TryParse(valor, System.Globalization.NumberStyles.HexNumber, Nothing, argb) Then c = Color.FromArgb(argb)
-        Return c
-    End Function
 
     ''' <summary>
     ''' Writes back to the same entries Configuraciones reads. It only updates keys already in the

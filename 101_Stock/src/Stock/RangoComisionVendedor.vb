@@ -100,31 +100,16 @@ Partial Public Class RangoComisionVendedor
                 End If
 
                 If xNode.Attributes.GetNamedItem("key").Value = Name.ToString + "Color1" Then
-                    TopLeftColor.Color = ColorDesdeNombre(xNode.Attributes.GetNamedItem("value").Value.ToString())
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(xNode.Attributes.GetNamedItem("value").Value.ToString())
                 End If
 
                 If xNode.Attributes.GetNamedItem("key").Value = Name.ToString + "Color2" Then
-                    BottomRightColor.Color = ColorDesdeNombre(xNode.Attributes.GetNamedItem("value").Value.ToString())
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(xNode.Attributes.GetNamedItem("value").Value.ToString())
                 End If
             End If
         Next
 
     End Sub
-
-    ''' <summary>
-    ''' Resolves a saved colour name. Names without a known colour are read as hexadecimal ARGB,
-    ''' which is how Color.Name writes custom colours.
-    ''' </summary>
-    Private Function ColorDesdeNombre(ByVal nombre As String) As Color
-        Dim c As Color = Color.FromName(nombre)
-        If Not c.IsKnownColor Then
-            Dim argb As Integer
-            If Integer.TryParse(nombre, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
-                c = Color.FromArgb(argb)
-            End If
-        End If
-        Return c
-    End Function
 
     ''' <summary>
     ''' Writes back only the keys that already exist in the file. A key that is missing is not

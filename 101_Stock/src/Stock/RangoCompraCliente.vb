@@ -75,22 +75,14 @@ Partial Public Class RangoCompraCliente
                 End If
                 If tmpNODETemp.Attributes.GetNamedItem("key").Value = "RangoVentasPorRubroColor1" Then
                     ' Colours are kept by name, or as ARGB hex when the colour has no name.
-                    TopLeftColor.Color = ColorDesdeTexto(tmpNODETemp.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(tmpNODETemp.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If tmpNODETemp.Attributes.GetNamedItem("key").Value = "RangoVentasPorRubroColor2" Then
-                    BottomRightColor.Color = ColorDesdeTexto(tmpNODETemp.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(tmpNODETemp.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
-    Private Function ColorDesdeTexto(ByVal valor As String) As Color
-        Dim c As Color = Color.FromName(valor)
-        Dim argb As Integer
-        If Not c.IsKnownColor AndAlso Integer.TryParse(valor, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
-            c = Color.FromArgb(argb)
-        End If
-        Return c
-    End Function
     ''' <summary>
     ''' Only keys already in the file are updated; none are added, and Save rewrites the whole file.
     ''' </summary>

@@ -42,7 +42,7 @@ Partial Public Class RangoComprasRealizadas
         ' Repaints so the background gradient picks up the new colour.
         Me.Refresh()
         ' Color.Name gives the known name, such as "Red", for named colours and hex digits for
-        ' others. Configuraciones reads it back through LeerColor, which accepts either form.
+        ' others. Configuraciones reads it back through Funcion.AColor, which accepts either form.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -98,10 +98,10 @@ Partial Public Class RangoComprasRealizadas
                     End If
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoDocumentosPendientesColor1" Then
-                    TopLeftColor.Color = LeerColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoDocumentosPendientesColor2" Then
-                    BottomRightColor.Color = LeerColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
@@ -109,16 +109,6 @@ Partial Public Class RangoComprasRealizadas
 
 
     End Sub
-    Private Function LeerColor(ByVal valor As String) As System.Drawing.Color
-        Dim leido As System.Drawing.Color = System.Drawing.Color.FromName(valor)
-        If Not leido.IsKnownColor Then
-            Try
-                leido = System.Drawing.Color.FromArgb(Convert.ToInt32(valor, 16))
-            Catch
-            End Try
-        End If
-        Return leido
-    End Function
     ''' <summary>
     ''' Writes the window state and the last picked colours back to ElriVo.xml, under the same file
     ''' rules as Configuraciones.

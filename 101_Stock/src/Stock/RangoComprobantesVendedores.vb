@@ -30,7 +30,7 @@ Partial Public Class RangoComprobantesVendedores
         ' Repaints so the gradient uses the new colour at once.
         Me.Refresh()
         ' Color.Name gives a name for known colours and a hex ARGB string for others. _Closing
-        ' saves these strings and Configuraciones reads them back through LeerColor.
+        ' saves these strings and Configuraciones reads them back through Funcion.AColor.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -77,22 +77,14 @@ Partial Public Class RangoComprobantesVendedores
                     End If
                 End If
                 If node.Attributes.GetNamedItem("key").Value = Name.ToString & "Color1" Then
-                    TopLeftColor.Color = LeerColor(node.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If node.Attributes.GetNamedItem("key").Value = Name.ToString & "Color2" Then
-                    BottomRightColor.Color = LeerColor(node.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
-
-    Private Function LeerColor(ByVal valor As String) As Color
-        Dim c As Color = Color.FromName(valor)
-        If c.IsKnownColor Then Return c
-        Dim argb As Integer
-        If Integer.TryParse(valor, System.Globalization.NumberStyles.HexNumber, System.Globalization.CultureInfo.InvariantCulture, argb) Then Return Color.FromArgb(argb)
-        Return c
-    End Function
 
     ''' <summary>
     ''' Updates only entries that already exist in ElriVo.xml, and never adds new ones. The whole

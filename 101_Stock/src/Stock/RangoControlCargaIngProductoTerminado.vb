@@ -72,23 +72,14 @@ Partial Public Class RangoControlCargaIngProductoTerminado
                 End If
                 If rowconfig.Attributes.GetNamedItem("key").Value = "RangoControlCargaOrdenProduccionColor1" Then
                     ' Color.FromName does not throw on an unknown name.
-                    Me.TopLeftColor.Color = ColorDesdeNombre(rowconfig.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(rowconfig.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If rowconfig.Attributes.GetNamedItem("key").Value = "RangoControlCargaOrdenProduccionColor2" Then
-                    Me.BottomRightColor.Color = ColorDesdeNombre(rowconfig.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(rowconfig.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
-
-    Private Function ColorDesdeNombre(ByVal nombre As String) As Color
-        Dim c As Color = Color.FromName(nombre)
-        Dim argb As Integer
-        If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, System.Globalization.NumberStyles.HexNumber, System.Globalization.CultureInfo.InvariantCulture, argb) Then
-            Return Color.FromArgb(argb)
-        End If
-        Return c
-    End Function
 
     Private Sub RangoControlCargaOrdenProduccion_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' The gradient is sized to ClientRectangle, so every resize needs a full repaint.

@@ -23,21 +23,13 @@ Partial Public Class RangoControlDocumentos
     ''' <summary>
     ''' Color.Name gives the known name for named colours, and Color.FromName in Configuraciones
     ''' turns that name back into the colour. For any other colour, Name gives a hex string that
-    ''' FromName does not map back, so ColorDesdeNombre reads it as an ARGB value.
+    ''' FromName does not map back, so Funcion.AColor reads it as an ARGB value.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
-    Private Function ColorDesdeNombre(ByVal nombre As String) As Color
-        Dim c As Color = Color.FromName(nombre)
-        Dim argb As Integer
-        If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, System.Globalization.NumberStyles.HexNumber, System.Globalization.CultureInfo.InvariantCulture, argb) Then
-            Return Color.FromArgb(argb)
-        End If
-        Return c
-    End Function
     ''' <summary>
     ''' Paints a diagonal gradient from TopLeftColor to BottomRightColor over the client area, in
     ''' place of the default background. LinearGradientBrush throws on an empty rectangle, for
@@ -92,10 +84,10 @@ Partial Public Class RangoControlDocumentos
                     End If
                 End If
                 If node.Attributes.GetNamedItem("key").Value = "RangoControlDocumentosColor1" Then
-                    TopLeftColor.Color = ColorDesdeNombre(node.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If node.Attributes.GetNamedItem("key").Value = "RangoControlDocumentosColor2" Then
-                    BottomRightColor.Color = ColorDesdeNombre(node.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next

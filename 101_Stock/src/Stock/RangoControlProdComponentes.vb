@@ -304,23 +304,14 @@ Partial Public Class RangoControlProdComponentes
                     End If
                 End If
                 If child.Attributes.GetNamedItem("key").Value = "RangoControlProdComponentesColor1" Then
-                    TopLeftColor.Color = ColorDesdeValor(child.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(child.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If child.Attributes.GetNamedItem("key").Value = "RangoControlProdComponentesColor2" Then
-                    BottomRightColor.Color = ColorDesdeValor(child.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(child.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
-
-    Private Function ColorDesdeValor(ByVal valor As String) As System.Drawing.Color
-        Dim c As System.Drawing.Color = System.Drawing.Color.FromName(valor)
-        Dim argb As Integer
-        If Not c.IsKnownColor AndAlso Integer.TryParse(valor, System.Globalization.NumberStyles.HexNumber, System.Globalization.CultureInfo.InvariantCulture, argb) Then
-            c = System.Drawing.Color.FromArgb(argb)
-        End If
-        Return c
-    End Function
 
 
     ''' <summary>

@@ -110,27 +110,14 @@ Partial Public Class RangoEstadisticoCompras
                 If oNod.Attributes.GetNamedItem("key").Value = "RangoEstadisticoComprasColor1" Then
                     ' Setting the picker raises ColorChanged, which repaints the form and fills
                     ' Color1 and Color2 from the restored colours.
-                    Me.TopLeftColor.Color = ColorDesdeNombre(oNod.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(oNod.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If oNod.Attributes.GetNamedItem("key").Value = "RangoEstadisticoComprasColor2" Then
-                    Me.BottomRightColor.Color = ColorDesdeNombre(oNod.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(oNod.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
-
-    ''' <summary>
-    ''' Rebuilds a colour from its stored name. A colour without a known name is stored as its
-    ''' hexadecimal ARGB value.
-    ''' </summary>
-    Private Function ColorDesdeNombre(ByVal nombre As String) As Color
-        Dim argb As Integer
-        Dim c As Color = Color.FromName(nombre)
-        If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
-            c = Color.FromArgb(argb)
-        End If
-        Return c
-    End Function
 
     ''' <summary>
     ''' Writes the same three keys back into ElriVo.xml. Only existing "add" nodes are updated, so

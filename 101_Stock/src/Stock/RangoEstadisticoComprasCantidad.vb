@@ -100,23 +100,14 @@ Partial Public Class RangoEstadisticoComprasCantidad
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoEstadisticoComprasCantidadColor1" Then
                     ' The stored text is whatever ColorChanged saved from Color.Name, read back
                     ' through Color.FromName, or parsed as hex ARGB when it is not a known name.
-                    TopLeftColor.Color = LeerColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoEstadisticoComprasCantidadColor2" Then
-                    BottomRightColor.Color = LeerColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
-
-    Private Function LeerColor(ByVal valor As String) As Color
-        Dim c As Color = Color.FromName(valor)
-        Dim argb As Integer
-        If Not c.IsKnownColor AndAlso Integer.TryParse(valor, System.Globalization.NumberStyles.HexNumber, Nothing, argb) Then
-            c = Color.FromArgb(argb)
-        End If
-        Return c
-    End Function
     ''' <summary>
     ''' Rewrites the same file on every close. Only add nodes whose key already exists are updated;
     ''' no node is created, so a key missing from the file is never persisted.

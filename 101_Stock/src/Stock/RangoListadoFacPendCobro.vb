@@ -101,28 +101,19 @@ Partial Public Class RangoListadoFacPendCobro
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                ' Keys are the form name plus "Color1" or "Color2". ColorDesdeNombre turns the
+                ' Keys are the form name plus "Color1" or "Color2". Funcion.AColor turns the
                 ' stored name, or the hex ARGB that Name gives for a custom colour, back into a colour.
                 If child.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    Me.TopLeftColor.Color = ColorDesdeNombre(child.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(child.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If child.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    Me.BottomRightColor.Color = ColorDesdeNombre(child.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(child.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
         Me.Color1 = TopLeftColor.Color.Name.ToString
         Me.Color2 = BottomRightColor.Color.Name.ToString
     End Sub
-
-    Private Function ColorDesdeNombre(ByVal nombre As String) As Drawing.Color
-        Dim c As Drawing.Color = Drawing.Color.FromName(nombre)
-        Dim argb As Integer
-        If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, System.Globalization.NumberStyles.HexNumber, System.Globalization.CultureInfo.InvariantCulture, argb) Then
-            Return Drawing.Color.FromArgb(argb)
-        End If
-        Return c
-    End Function
     ''' <summary>
     ''' Writes window state and colours back to the same file. Only entries that already exist are
     ''' updated; no new "add" element is ever created, so a key absent from the file is never

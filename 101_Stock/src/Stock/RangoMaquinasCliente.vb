@@ -3,7 +3,6 @@ Imports System.Xml
 Imports CrystalDecisions.CrystalReports.Engine
 Imports System.Reflection
 Imports System.Drawing.Drawing2D
-Imports System.Globalization
 
 
 Namespace Stock
@@ -29,7 +28,7 @@ Partial Public Class RangoMaquinasCliente
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged
         ' Repaints at once so the new gradient shows.
         Refresh()
-        ' The colour name is stored so Configuraciones can rebuild it with ColorGuardado.
+        ' The colour name is stored so Configuraciones can rebuild it with Funcion.AColor.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -93,26 +92,15 @@ Partial Public Class RangoMaquinasCliente
                     End If
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = ColorGuardado(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = ColorGuardado(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next nodo
 
     End Sub
-    ''' <summary>
-    ''' Rebuilds a stored colour from its name. A custom colour is stored as its ARGB hex value.
-    ''' </summary>
-    Private Function ColorGuardado(ByVal valor As String) As Color
-        Dim c As Color = Color.FromName(valor)
-        Dim argb As Integer
-        If Not c.IsKnownColor AndAlso Integer.TryParse(valor, NumberStyles.HexNumber, CultureInfo.InvariantCulture, argb) Then
-            c = Color.FromArgb(argb)
-        End If
-        Return c
-    End Function
     ''' <summary>
     ''' Writes the state back into the same file on every close. Only add nodes already in the file
     ''' are updated. A key that is missing is not created, so that setting is not kept.

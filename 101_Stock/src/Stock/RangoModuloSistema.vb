@@ -18,7 +18,7 @@ Partial Public Class RangoModuloSistema
 
 
     ''' <summary>
-    ''' Stores the colours by name so Configuraciones can read them back with LeerColor. Color1
+    ''' Stores the colours by name so Configuraciones can read them back with Funcion.AColor. Color1
     ''' and Color2 are only filled here, and Closing writes them to the file.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As _
@@ -78,24 +78,14 @@ Partial Public Class RangoModuloSistema
                     End If
                 End If
                 If Nodo.Attributes.GetNamedItem("key").Value = "RangoModuloSistemaColor1" Then
-                    TopLeftColor.Color = LeerColor(Nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(Nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If Nodo.Attributes.GetNamedItem("key").Value = "RangoModuloSistemaColor2" Then
-                    BottomRightColor.Color = LeerColor(Nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(Nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
-    ' A known name is read with Color.FromName; a custom colour's name is its ARGB value in hex.
-    Private Function LeerColor(ByVal valor As String) As Color
-        Dim c As Color = Color.FromName(valor)
-        If c.IsKnownColor Then Return c
-        Dim argb As Integer
-        If Integer.TryParse(valor, Globalization.NumberStyles.HexNumber, Nothing, argb) Then
-            Return Color.FromArgb(argb)
-        End If
-        Return c
-    End Function
     ''' <summary>
     ''' Rewrites the same file on every close. Only keys already present are updated; missing ones
     ''' are never added.

@@ -86,22 +86,14 @@ Partial Public Class RangoMovimientoDevolucion
                     End If
                 End If
                 If Node.Attributes.GetNamedItem("key").Value = "MovimientoDevolucionColor1" Then
-                    Me.TopLeftColor.Color = ColorDesdeNombre(Node.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(Node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If Node.Attributes.GetNamedItem("key").Value = "MovimientoDevolucionColor2" Then
-                    Me.BottomRightColor.Color = ColorDesdeNombre(Node.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(Node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
     End Sub
-    Private Function ColorDesdeNombre(ByVal nombre As String) As System.Drawing.Color
-        Dim c As System.Drawing.Color = System.Drawing.Color.FromName(nombre)
-        Dim argb As Integer
-        If Not c.IsKnownColor AndAlso Integer.TryParse(nombre, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, argb) Then
-            c = System.Drawing.Color.FromArgb(argb)
-        End If
-        Return c
-    End Function
     ''' <summary>
     ''' The same file is rewritten on every close. Only keys already present are updated; missing
     ''' keys are never added.
