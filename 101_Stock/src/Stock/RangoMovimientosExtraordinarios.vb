@@ -784,8 +784,7 @@ Partial Public Class RangoMovimientosExtraordinarios
     Public Function Validaciones() As Boolean
 
         If TextBox1.Text.Trim.Length <> 0 And TextBox2.Text.Trim.Length <> 0 Then
-            ' Codes are compared as strings, character by character, not as numbers.
-            If TextBox1.Text > TextBox2.Text Then
+            If sentFuncion.validacion_rango_informe(TextBox1, TextBox2) <> "0" Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox2.Focus()
                 Return False
