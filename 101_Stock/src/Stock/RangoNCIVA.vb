@@ -35,7 +35,7 @@ Public Class RangoNCIVA
 
     ''' <summary>
     ''' Color1 and Color2 are only set here. Linea_Closing writes them back to the file, and
-    ''' Configuraciones reads the names back with Color.FromName.
+    ''' Configuraciones reads the names back with AColor.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
@@ -114,10 +114,10 @@ Public Class RangoNCIVA
                     End If
                 End If
                 If objXmlNode.Attributes.GetNamedItem("key").Value = "RangoNCIVAColor1" Then
-                    Me.TopLeftColor.Color = Color.FromName(objXmlNode.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(objXmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If objXmlNode.Attributes.GetNamedItem("key").Value = "RangoNCIVAColor2" Then
-                    Me.BottomRightColor.Color = Color.FromName(objXmlNode.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(objXmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Loop
