@@ -408,7 +408,7 @@ Partial Public Class RangoNotaCreditoAnulado
         If InStr(CStr(strPermitidos), Chr(KeyAscii), CompareMethod.Text) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 Then
+            If KeyAscii >= 48 And KeyAscii <= 57 Then
                 If TextBox3.Text.Length = 2 Or TextBox3.Text.Length = 5 Then TextBox3.AppendText("/")
             End If
 
@@ -430,7 +430,7 @@ Partial Public Class RangoNotaCreditoAnulado
         If InStr(CStr(strPermitidos), Chr(KeyAscii), CompareMethod.Text) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 Then
+            If KeyAscii >= 48 And KeyAscii <= 57 Then
                 If TextBox4.Text.Length = 2 Or TextBox4.Text.Length = 5 Then TextBox4.AppendText("/")
             End If
             If KeyAscii = 13 Then ComboBox1.Focus()
