@@ -274,7 +274,7 @@ Partial Public Class RangoPagoIVA
     Public Function Validaciones() As Boolean
 
         If txtDesdeSucursal.Text.Length <> 0 And txtHastaSucursal.Text.Length <> 0 Then
-            If txtHastaSucursal.Text < txtDesdeSucursal.Text Then
+            If Val(txtHastaSucursal.Text) < Val(txtDesdeSucursal.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 txtHastaSucursal.Focus()
                 Return False
