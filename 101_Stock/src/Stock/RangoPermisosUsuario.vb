@@ -29,7 +29,7 @@ Partial Public Class RangoPermisosUsuario
 
     ''' <summary>
     ''' The repaint shows the new gradient. The colour names are kept so Closing can save them for
-    ''' Color.FromName to read back.
+    ''' Configuraciones to read back.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
@@ -84,10 +84,10 @@ Partial Public Class RangoPermisosUsuario
                     End If
                 End If
                 If node.Attributes.GetNamedItem("key").Value = "RangoPermisosUsuarioColor1" Then
-                    Me.TopLeftColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If node.Attributes.GetNamedItem("key").Value = "RangoPermisosUsuarioColor2" Then
-                    Me.BottomRightColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
