@@ -18,7 +18,7 @@ Partial Public Class RangoPlanillaMensualDescuentoOf
     BottomRightColor.ColorChanged
         Me.Refresh()
         ' Colours are kept by name because they are written back to the settings file on closing
-        ' and rebuilt with Color.FromName on the next load.
+        ' and rebuilt from that name on the next load.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -84,10 +84,10 @@ Partial Public Class RangoPlanillaMensualDescuentoOf
                     End If
                 End If
                 If nd.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = Color.FromName(nd.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nd.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nd.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = Color.FromName(nd.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nd.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
