@@ -48,11 +48,13 @@ Partial Public Class RangoPlanillaRendicionCaja
                 If Nodo.Attributes.GetNamedItem("key").Value = "RangoDiarioCajaColor1" Then
                     ' obtiene el color
                     Me.TopLeftColor.Color = System.Drawing.Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Color1 = Nodo.Attributes.GetNamedItem("value").Value.ToString
                 End If
                 ' si la clave es RangoDiarioCajaColor2
                 If Nodo.Attributes.GetNamedItem("key").Value = "RangoDiarioCajaColor2" Then
                     ' obtiene el color
                     Me.BottomRightColor.Color = System.Drawing.Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Color2 = Nodo.Attributes.GetNamedItem("value").Value.ToString
                 End If
             End If
         Next
