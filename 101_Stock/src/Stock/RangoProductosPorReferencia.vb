@@ -28,7 +28,7 @@ Partial Public Class RangoProductosPorReferencia
 
         Refresh()
         ' Colour names are kept here and written to the settings file on close. Configuraciones
-        ' reads them back with Color.FromName.
+        ' reads them back as a colour name or, for unnamed colours, as ARGB hex.
         Color1 = TopLeftColor.Color.Name.ToString()
         Color2 = BottomRightColor.Color.Name.ToString()
     End Sub
@@ -88,10 +88,10 @@ Partial Public Class RangoProductosPorReferencia
                     End If
                 End If
                 If aNode.Attributes.GetNamedItem("key").Value = "MovimientoComprasColor1" Then
-                    TopLeftColor.Color = Color.FromName(aNode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(aNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If aNode.Attributes.GetNamedItem("key").Value = "MovimientoComprasColor2" Then
-                    BottomRightColor.Color = Color.FromName(aNode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(aNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
