@@ -23,7 +23,7 @@ Partial Public Class RangoRemisonesAnuladas
     ''' </summary>
     Dim condiciones As String = ""
     ''' <summary>
-    ''' Colour names written back to the settings file on closing. Only ColorChanged assigns them.
+    ''' Colour names written back to the settings file on closing. ColorChanged and _Closing assign them.
     ''' </summary>
     Dim Color1, Color2 As String
     Dim sentFuncion As New Funcion.Funcion
@@ -44,7 +44,7 @@ Partial Public Class RangoRemisonesAnuladas
 
     ''' <summary>
     ''' Refresh repaints the gradient with the new colour. Color.Name is the text that
-    ''' Configuraciones later passes to Color.FromName.
+    ''' Configuraciones later passes to AColor.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
@@ -96,8 +96,8 @@ Partial Public Class RangoRemisonesAnuladas
                         WindowState = FormWindowState.Normal
                     End If
                 End If
-                If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString() & "Color1" Then TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
-                If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString() & "Color2" Then BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
+                If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString() & "Color1" Then TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString())
+                If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString() & "Color2" Then BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString())
             End If
         Next
     End Sub
@@ -107,6 +107,8 @@ Partial Public Class RangoRemisonesAnuladas
     ''' entries are updated; missing keys are not created, so a form without entries keeps none.
     ''' </summary>
     Private Sub _Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        Color1 = TopLeftColor.Color.Name.ToString()
+        Color2 = BottomRightColor.Color.Name.ToString()
         Dim ensamblado As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
         Dim ruta As String = ensamblado.Location
         Dim directorio As String = ruta
