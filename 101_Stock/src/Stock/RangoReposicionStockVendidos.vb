@@ -533,7 +533,7 @@ Partial Public Class RangoReposicionStockVendidos
                 TextBox2.Focus()
                 e.Handled = True
             Case Keys.Down
-                TextBox19.Focus()
+                TextBox10.Focus()
                 e.Handled = True
         End Select
     End Sub
