@@ -17,7 +17,7 @@ Partial Public Class RangoReposicionStockVendidosNuevo
 
     ''' <summary>
     ''' Both pickers share this handler. Color.Name is stored because Configuraciones reads it back
-    ''' with Color.FromName, so the saved text has to stay in a form FromName accepts.
+    ''' by name, or as ARGB hex when the colour is not a named one.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         ' The background gradient uses the picker colours, so the form is repainted as soon as
@@ -82,9 +82,9 @@ Partial Public Class RangoReposicionStockVendidosNuevo
                         Me.WindowState = FormWindowState.Normal
                     End If
                 ElseIf nododinamico.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(nododinamico.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nododinamico.Attributes.GetNamedItem("value").Value.ToString)
                 ElseIf nododinamico.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(nododinamico.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nododinamico.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -510,7 +510,7 @@ Partial Public Class RangoReposicionStockVendidosNuevo
                 TextBox2.Focus()
                 e.Handled = True
             Case Keys.Down
-                TextBox19.Focus()
+                TextBox10.Focus()
                 e.Handled = True
         End Select
     End Sub
