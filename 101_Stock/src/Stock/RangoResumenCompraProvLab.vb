@@ -323,6 +323,7 @@ Partial Public Class RangoResumenCompraProvLab
         Configuraciones()
 
         Call MonedaPredeterminada()
+        DecimalMoneda()
 
         ' Both branch bounds start at "13". These assignments do not raise Validated, so the
         ' descriptions are looked up here directly.
@@ -907,7 +908,7 @@ Partial Public Class RangoResumenCompraProvLab
             If Me.FlatRadioButton2.Checked = True Then
                 condiciones &= " AND ISNULL(C.MODALIDADPAGO, 0) = 0"
             ElseIf Me.FlatRadioButton3.Checked = True Then
-                condiciones &= " AND ISNULL(C.MODALIDADPAGO, 1) = 1"
+                condiciones &= " AND ISNULL(C.MODALIDADPAGO, 0) = 1"
             End If
         End If
     End Sub
