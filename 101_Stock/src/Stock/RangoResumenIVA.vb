@@ -37,7 +37,7 @@ Partial Public Class RangoResumenIVA
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged, TopLeftColor.ColorChanged
         Me.Refresh()
         ' Colors are kept by Name so that Configuraciones can turn them back into colors with
-        ' Color.FromName.
+        ' Global.Funcion.Funcion.AColor.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -99,10 +99,10 @@ Partial Public Class RangoResumenIVA
                     End If
                 End If
                 If objeto.Attributes.GetNamedItem("key").Value = Me.Name & "Color1" Then
-                    Me.TopLeftColor.Color = Color.FromName(objeto.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(objeto.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If objeto.Attributes.GetNamedItem("key").Value = Me.Name & "Color2" Then
-                    Me.BottomRightColor.Color = Color.FromName(objeto.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(objeto.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         End While
@@ -279,7 +279,7 @@ Partial Public Class RangoResumenIVA
         Finally
             ' An empty TxtMoneda1 after the Try means no rate was loaded for today's date.
             If TxtMoneda1.Text.Length = 0 Then
-                Mensaje("No existe una cotización cargada para la fecha " & Me.TextBox4.Text & " , por favor ingrese una")
+                Mensaje("No existe una cotización cargada para la fecha " & Now.ToShortDateString & " , por favor ingrese una")
             End If
         End Try
 
