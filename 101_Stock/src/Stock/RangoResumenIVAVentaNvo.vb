@@ -174,7 +174,7 @@ Partial Public Class RangoResumenIVAVentaNvo
         Label27.Text = "Desde Cuenta"
         Label29.Text = "Hasta Cuenta"
         Label9.Text = "Desde Producto"
-        Label13.Text = "Desde Producto"
+        Label13.Text = "Hasta Producto"
         Label30.Text = "Desde Vendedor"
         Label32.Text = "Hasta Vendedor"
         Label34.Text = "Desde Estado"
@@ -408,6 +408,7 @@ Partial Public Class RangoResumenIVAVentaNvo
         Texto()
         Configuraciones()
         MonedaPredeterminada()
+        DecimalMoneda()
         txtNumSucursalDesde.Focus()
 
     End Sub
@@ -1295,9 +1296,11 @@ Partial Public Class RangoResumenIVAVentaNvo
                 TEXTBOX12.Focus()
             Else
                 Label21.Text = Principal.funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "NUMMONEDA", TEXTBOX12.Text, Principal.EmpCodigo)
-                ' MonedaCotizacion reads TextBox7.Tag, so this reloads the rate of the report
-                ' currency and replaces any rate the user typed.
-                MonedaCotizacion()
+                ' MonedaCotizacion reads TextBox7.Tag, so it reloads the rate of the report
+                ' currency only when no rate has been entered.
+                If TxtMoneda1.Text.Trim.Length = 0 Then
+                    MonedaCotizacion()
+                End If
             End If
         Else
             Label21.Text = ""
@@ -1312,7 +1315,9 @@ Partial Public Class RangoResumenIVAVentaNvo
                 TEXTBOX13.Focus()
             Else
                 Label23.Text = Principal.funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "NUMMONEDA", TEXTBOX13.Text, Principal.EmpCodigo)
-                MonedaCotizacion()
+                If TxtMoneda1.Text.Trim.Length = 0 Then
+                    MonedaCotizacion()
+                End If
             End If
         Else
             Label23.Text = ""
@@ -1429,7 +1434,8 @@ Partial Public Class RangoResumenIVAVentaNvo
         Principal.Mensaje(Principal.funcion.descripcion_rango(TEXTBOX15, Label37, "NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "DESESTADOPRODUCTO", "" & Principal.EmpCodigo))
     End Sub
     ''' <summary>
-    ''' Ranges are compared as text, character by character, so "10" sorts before "9". Each failure
+    ''' Ranges other than accounts are compared as text, character by character, so "10" sorts
+    ''' before "9"; accounts are compared as numbers. Each failure
     ''' shows a message, moves focus and stops at the first problem found.
     ''' </summary>
     Function Validaciones()
@@ -1494,7 +1500,7 @@ Partial Public Class RangoResumenIVAVentaNvo
             Return False
         End If
         If TxtConta1.Text.Length <> 0 And TxtConta2.Text.Length <> 0 Then
-            If TxtConta2.Cuenta < TxtConta1.Cuenta Then
+            If Decimal.Parse(CuentaNumero(TxtConta2.Cuenta), Globalization.CultureInfo.InvariantCulture) < Decimal.Parse(CuentaNumero(TxtConta1.Cuenta), Globalization.CultureInfo.InvariantCulture) Then
                 Principal.Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TxtConta2.Focus()
                 Return False
@@ -1560,13 +1566,13 @@ Partial Public Class RangoResumenIVAVentaNvo
         End If
         ' comprobante numeracion
         If Me.textbox11.Text.Trim.Length <> 0 And Me.textbox10.Text.Trim.Length <> 0 Then
-            condiciones = condiciones + " AND TC.NUMTIPOCOMPRO >= '" & Comillas(Me.textbox10.Text.Trim) & "' AND TC.NUMTIPOCOMPRO <= '" & Comillas(Me.textbox11.Text.Trim) & "' "
+            condiciones = condiciones + " AND TC.NUMTIPOCOMPRO >= '" & Comillas(Me.textbox11.Text.Trim) & "' AND TC.NUMTIPOCOMPRO <= '" & Comillas(Me.textbox10.Text.Trim) & "' "
         End If
-        If Me.textbox10.Text.Trim.Length <> 0 And Me.textbox11.Text.Trim.Length = 0 Then
-            condiciones = condiciones + " AND TC.NUMTIPOCOMPRO >= '" & Comillas(Me.textbox10.Text.Trim) & "' "
+        If Me.textbox11.Text.Trim.Length <> 0 And Me.textbox10.Text.Trim.Length = 0 Then
+            condiciones = condiciones + " AND TC.NUMTIPOCOMPRO >= '" & Comillas(Me.textbox11.Text.Trim) & "' "
         End If
-        If Me.textbox10.Text.Trim.Length = 0 And Me.textbox11.Text.Trim.Length <> 0 Then
-            condiciones = condiciones + " AND TC.NUMTIPOCOMPRO <= '" & Comillas(Me.textbox11.Text.Trim) & "' "
+        If Me.textbox11.Text.Trim.Length = 0 And Me.textbox10.Text.Trim.Length <> 0 Then
+            condiciones = condiciones + " AND TC.NUMTIPOCOMPRO <= '" & Comillas(Me.textbox10.Text.Trim) & "' "
         End If
         'fechas 
         If Me.Fecha1.FechaCadena <> "" And Me.Fecha2.FechaCadena <> "" Then
