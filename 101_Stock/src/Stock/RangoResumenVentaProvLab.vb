@@ -20,8 +20,8 @@ Partial Public Class RangoResumenVentaProvLab
     Dim condicionesLab As String = ""
     Dim proveedor As String
     ''' <summary>
-    ''' This stays 0 until the TextBox7 or TxtMoneda1 Validated handler runs DecimalMoneda. It is
-    ''' passed to the report as the decimal count.
+    ''' This is set by DecimalMoneda, which runs on Load and in the TextBox7 and TxtMoneda1
+    ''' Validated handlers. It is passed to the report as the decimal count.
     ''' </summary>
     Dim canDecimales As Integer
 
@@ -287,6 +287,7 @@ Partial Public Class RangoResumenVentaProvLab
         ' that is already cleared.
         Configuraciones()
         Me.MonedaPredeterminada()
+        DecimalMoneda()
         Me.TextBox2.Focus()
     End Sub
     Private Sub cmdMostrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMostrar.Click
@@ -735,7 +736,7 @@ Partial Public Class RangoResumenVentaProvLab
                 Me.TextBox12.Focus()
             Else
                 Me.Label21.Text = funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "NUMMONEDA", Me.TextBox12.Text, EmpCodigo)
-                Me.MonedaCotizacion()
+                If Me.TxtMoneda1.Text.Trim.Length = 0 Then Me.MonedaCotizacion()
             End If
         Else
             Me.Label21.Text = ""
@@ -751,7 +752,7 @@ Partial Public Class RangoResumenVentaProvLab
                 Me.TextBox13.Focus()
             Else
                 Me.Label23.Text = funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "NUMMONEDA", Me.TextBox13.Text, EmpCodigo)
-                Me.MonedaCotizacion()
+                If Me.TxtMoneda1.Text.Trim.Length = 0 Then Me.MonedaCotizacion()
             End If
         Else
             Me.Label23.Text = ""
@@ -868,13 +869,13 @@ Partial Public Class RangoResumenVentaProvLab
             condiciones = condiciones & " AND S.NUMSUCURSAL <= '" & EscaparComillas(Me.TextBox1.Text.Trim) & "' "
         End If
         If Me.TextBox11.Text.Trim.Length <> 0 And Me.TextBox10.Text.Trim.Length <> 0 Then
-            condiciones = condiciones & " AND TC.NUMTIPOCOMPRO >= '" & EscaparComillas(Me.TextBox10.Text.Trim) & "' AND TC.NUMTIPOCOMPRO <= '" & EscaparComillas(Me.TextBox11.Text.Trim) & "' "
+            condiciones = condiciones & " AND TC.NUMTIPOCOMPRO >= '" & EscaparComillas(Me.TextBox11.Text.Trim) & "' AND TC.NUMTIPOCOMPRO <= '" & EscaparComillas(Me.TextBox10.Text.Trim) & "' "
         End If
-        If Me.TextBox10.Text.Trim.Length <> 0 And Me.TextBox11.Text.Trim.Length = 0 Then
-            condiciones = condiciones & " AND TC.NUMTIPOCOMPRO >= '" & EscaparComillas(Me.TextBox10.Text.Trim) & "' "
+        If Me.TextBox11.Text.Trim.Length <> 0 And Me.TextBox10.Text.Trim.Length = 0 Then
+            condiciones = condiciones & " AND TC.NUMTIPOCOMPRO >= '" & EscaparComillas(Me.TextBox11.Text.Trim) & "' "
         End If
-        If Me.TextBox10.Text.Trim.Length = 0 And Me.TextBox11.Text.Trim.Length <> 0 Then
-            condiciones = condiciones & " AND TC.NUMTIPOCOMPRO <= '" & EscaparComillas(Me.TextBox11.Text.Trim) & "' "
+        If Me.TextBox11.Text.Trim.Length = 0 And Me.TextBox10.Text.Trim.Length <> 0 Then
+            condiciones = condiciones & " AND TC.NUMTIPOCOMPRO <= '" & EscaparComillas(Me.TextBox10.Text.Trim) & "' "
         End If
 
 
