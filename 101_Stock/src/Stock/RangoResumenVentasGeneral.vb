@@ -82,12 +82,12 @@ Partial Public Class RangoResumenVentasGeneral
                     End If
                 End If
                 If y.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    ' Color.FromName restores only known colour names; any other text gives a
-                    ' colour with ARGB value 0.
-                    TopLeftColor.Color = Color.FromName(y.Attributes.GetNamedItem("value").Value.ToString) ' retorna los colores de las esquinas
+                    ' AColor restores known colour names and hexadecimal ARGB names; any
+                    ' other text gives a colour with ARGB value 0.
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(y.Attributes.GetNamedItem("value").Value.ToString) ' retorna los colores de las esquinas
                 End If
                 If y.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = Color.FromName(y.Attributes.GetNamedItem("value").Value.ToString) ' retorna los colores de las esquinas
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(y.Attributes.GetNamedItem("value").Value.ToString) ' retorna los colores de las esquinas
                 End If
 
 
@@ -608,7 +608,7 @@ Partial Public Class RangoResumenVentasGeneral
         Else
             ' The 0/1 flags tell the query which grouping boxes were ticked. condiciones and
             ' condiciones2 must have been built by ArmarCondicion from the current inputs.
-            ds = informe.infRangoResumenVentasGeneral(canDecimales, tb_d_sucursal.Text, lbl_d_sucursal.Text, tb_h_sucursal.Text, lbl_h_sucursal.Text, tb_d_cliente.Text, lbl_d_cliente.Text, tb_h_cliente.Text, lbl_d_cliente.Text, tb_d_vendedor.Text, lbl_d_vendedor.Text, tb_h_vendedor.Text, lbl_h_vendedor.Text, Fecha1.FechaCadena, Fecha2.FechaCadena, tb_d_marca.Text, lbl_d_marca.Text, tb_h_marca.Text, lbl_h_marca.Text, tb_d_proveedor.Text, lbl_d_proveedor.Text, tb_h_proveedor.Text, lbl_h_proveedor.Text, condiciones, condiciones2, vend, zona, cli)
+            ds = informe.infRangoResumenVentasGeneral(canDecimales, tb_d_sucursal.Text, lbl_d_sucursal.Text, tb_h_sucursal.Text, lbl_h_sucursal.Text, tb_d_cliente.Text, lbl_d_cliente.Text, tb_h_cliente.Text, lbl_h_cliente.Text, tb_d_vendedor.Text, lbl_d_vendedor.Text, tb_h_vendedor.Text, lbl_h_vendedor.Text, Fecha1.FechaCadena, Fecha2.FechaCadena, tb_d_marca.Text, lbl_d_marca.Text, tb_h_marca.Text, lbl_h_marca.Text, tb_d_proveedor.Text, lbl_d_proveedor.Text, tb_h_proveedor.Text, lbl_h_proveedor.Text, condiciones, condiciones2, vend, zona, cli)
             CreaObjetoExcel(ds, fileName, cb_vendedor.Checked, cb_zona.Checked, cb_cliente.Checked)
         End If
     End Sub
