@@ -108,10 +108,10 @@ Partial Public Class RangoRetenciones
                     End If
                 End If
                 If Nodo.Attributes.GetNamedItem("key").Value = "RangoResumenCobranzasColor1" Then
-                    TopLeftColor.Color = Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(Nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If Nodo.Attributes.GetNamedItem("key").Value = "RangoResumenCobranzasColor2" Then
-                    BottomRightColor.Color = Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(Nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -218,8 +218,8 @@ Partial Public Class RangoRetenciones
         RadioButton1.Text = "Compras"
         RadioButton2.Text = "Ventas"
         RadioButton3.Text = "Todas"
-        ' Compras is the default, matching tipoBusqueda 0 set below only until the report is first
-        ' shown.
+        ' Compras is the default. tipoBusqueda 0 set below is only a start value; Mostrar sets it
+        ' from these buttons.
         RadioButton1.Checked = True
         RadioButton2.Checked = False
         RadioButton3.Checked = False
@@ -346,9 +346,9 @@ Partial Public Class RangoRetenciones
     Private Sub cmdMostrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMostrar.Click
         If Validaciones() = True Then
             ' ArmarCondicion must run before infRetenciones. It reads tipoBusqueda to choose
-            ' client or supplier columns, and infRetenciones then overwrites tipoBusqueda from the
-            ' radio buttons. So the columns follow the last lookup in TextBox10, or the previous
-            ' run, not the current radio choice.
+            ' client or supplier columns, so tipoBusqueda is first set from the radio buttons,
+            ' the same way infRetenciones sets it.
+            If RadioButton1.Checked = True Then tipoBusqueda = 1 Else tipoBusqueda = 0
             ArmarCondicion()
 
             infRetenciones()
@@ -459,8 +459,9 @@ Partial Public Class RangoRetenciones
                         TextBox10.Tag = Campo_clave_tablas
                         TextBox10.Text = Campo_numero_tablas
                         Label19.Text = Campo_descripcion_tablas
-                        ' Only a lookup from this box sets tipoBusqueda. The Desde box never does,
-                        ' so its Tag may belong to the other table.
+                        ' A lookup from this box sets tipoBusqueda until Mostrar sets it from the
+                        ' radio buttons. The Desde box never does, so its Tag may belong to the
+                        ' other table.
                         tipoBusqueda = 0
                     End If
                 Else
