@@ -83,10 +83,10 @@ Partial Public Class RangoVentasIVA
                     End If
                 End If
                 If elNodo.Attributes.GetNamedItem("key").Value = "RangoVentasPorRubroColor1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(elNodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(elNodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If elNodo.Attributes.GetNamedItem("key").Value = "RangoVentasPorRubroColor2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(elNodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(elNodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
