@@ -83,10 +83,10 @@ Partial Public Class RangoVentasXVendedor
                     End If
                 End If
                 If xNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = Color.FromName(xNode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(xNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If xNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = Color.FromName(xNode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(xNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -184,12 +184,12 @@ Partial Public Class RangoVentasXVendedor
         TextBox22.Text = ""
         Label47.Text = ""
         Label50.Text = ""
-        ' The strings are built as day/month/year, so CDate gives the first and last day of the
-        ' current month only under a culture that reads the day first. For a 30-day month
+        ' The dates are built from year, month and day, giving the first and last day of the
+        ' current month under any culture. For a 30-day month
         ' DaysInMonth returns 30, giving the 1st to the 30th. Both defaults fall in one year, so
         ' they pass Validaciones.
-        Fecha1.Text = CDate("01/" + Now.Month.ToString + "/" + Now.Year.ToString).ToShortDateString
-        Fecha2.Text = CDate(DateTime.DaysInMonth(Now.Year, Now.Month) & "/" + Now.Month.ToString + "/" + Now.Year.ToString).ToShortDateString
+        Fecha1.Text = New Date(Now.Year, Now.Month, 1).ToShortDateString
+        Fecha2.Text = New Date(Now.Year, Now.Month, DateTime.DaysInMonth(Now.Year, Now.Month)).ToShortDateString
         ' Resets the summary to products, so one option is always checked when the report is
         ' built.
         FlatRadioButton8.Checked = True
