@@ -257,6 +257,8 @@ Partial Public Class ReImpresionComprobantes
         Try
             If Not ValidarComprobante(mostrarMensaje) Then Return False
 
+            If codVentaSeleccionada > 0 Then Return True
+
             Dim numeroVenta As String = txtNumeroVenta.Text.Trim()
 
             If numeroVenta = "" Then
@@ -301,6 +303,9 @@ Partial Public Class ReImpresionComprobantes
             Return True
 
         Catch ex As Exception
+            cargandoDatos = False
+            codVentaSeleccionada = 0
+            txtNumeroVenta.Tag = 0
             If mostrarMensaje Then
                 MessageBox.Show("No se pudo validar la venta." & vbCrLf & ex.Message,
                                 "Reimpresión",
