@@ -200,8 +200,8 @@ Partial Public Class ReciboMercaderiaRemisionCompras
                 ' earlier document type is kept.
                 Global.Stock.Principal.nomImpresora = ""
                 Try
-                    ' Any error while reading the last number is swallowed. The reader is still
-                    ' closed in Finally.
+                    ' Any error while reading the last number is shown to the user. The reader is
+                    ' still closed in Finally.
                     dr = sentdetpc.Ultimo(Val(TextBox35.Tag), Global.Stock.Principal.IpMaquina, Principal.EmpCodigo, Principal.SucCodigo)
                     Try
                         While dr.Read
@@ -223,12 +223,12 @@ Partial Public Class ReciboMercaderiaRemisionCompras
                             Global.Stock.Principal.nomImpresora = dr.Item("impresora")
                         End While
                     Catch ex As Exception
-
+                        Mensaje(ex.Message)
                     Finally
                         dr.Close()
                     End Try
                 Catch ex As Exception
-
+                    Mensaje(ex.Message)
                 End Try
             Else
                 Mensaje("No existe tipo de comprobante")
@@ -241,7 +241,7 @@ Partial Public Class ReciboMercaderiaRemisionCompras
         codcompra = TextBox1.Text
         ' A purchase that already has applied payments cannot be changed. The check runs before
         ' the user is asked to confirm.
-        If sentFuncion.Maximo("CODCOMPRA", "FACTURAPAGOAFECTADA WHERE CODCOMRPA = " & codcompra & " ") > 0 Then
+        If sentFuncion.Maximo("CODCOMPRA", "FACTURAPAGOAFECTADA WHERE CODCOMPRA = " & codcompra & " ") > 0 Then
             Mensaje("Esta Compra no se puede modificar porque ya tiene pagos aplicados")
             Exit Sub
         End If
@@ -350,7 +350,7 @@ Partial Public Class ReciboMercaderiaRemisionCompras
 
                 ' Characters 8 to 13 of the stored note number are shown. An empty result falls
                 ' back to a plain success message.
-                numero = (sentFuncion.ExecuteScalar("SELECT SUBSTRING(NUMREMISION,8,6) FROM REMISIONCOMPRA WHERE CODREMISION = " & fi & " "))
+                numero = (sentFuncion.ExecuteScalar("SELECT SUBSTRING(NUMREMISION,8,6) FROM REMISIONCOMPRAS WHERE CODREMISIONCOMPRA = " & fi & " "))
                 If numero <> "" Then
                     Dim frmMsg As New frmMensaje
                     frmMsg.cmdNo.Visible = False
