@@ -144,7 +144,7 @@ Partial Public Class ReciboMercaderiaRemisionCompras
         TextBox17.DataBindings.Add(New Binding("Tag", dsMoverCompras, "Table.CODSUCURSAL"))
         Label31.DataBindings.Add(New Binding("Text", dsMoverCompras, "Table.DESSUCURSAL"))
         ' ESTADO 0 means unchecked. Any other value checks the box.
-        If CheckBox2.Tag = 0 Then
+        If IsDBNull(CheckBox2.Tag) OrElse CheckBox2.Tag = 0 Then
             CheckBox2.Checked = False
         Else
             CheckBox2.Checked = True
@@ -479,10 +479,15 @@ Partial Public Class ReciboMercaderiaRemisionCompras
                     finvigencia = dr("FECHAVALIDEZFIN")
                 End While
             Catch Exce As Exception
+                Throw
             Finally
                 dr.Close()
             End Try
         Catch ex As Exception
+            Timbrado = Nothing
+            iniciovigencia = Nothing
+            finvigencia = Nothing
+            Mensaje("Error al leer la secuencia: " & ex.Message)
         End Try
     End Sub
     Private Sub cmdGrabar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGrabar.Click
