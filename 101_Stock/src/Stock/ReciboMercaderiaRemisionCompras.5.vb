@@ -904,6 +904,7 @@ Partial Public Class ReciboMercaderiaRemisionCompras
 
             If (ValorFacturado = 1) Then
 
+                dr.Close()
                 Mensaje("Este comprobante ya fue facturado, no se puede entregar")
                 TextBox4.Text = ""
                 TextBox4.Focus()
@@ -931,6 +932,7 @@ Partial Public Class ReciboMercaderiaRemisionCompras
                 ' No detail rows counts as pending, so a remission purchase with nothing received
                 ' yet still loads.
                 estadoRemision = False
+                dr.Close()
 
             End If
 
