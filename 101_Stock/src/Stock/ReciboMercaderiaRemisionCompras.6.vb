@@ -52,6 +52,7 @@ Partial Public Class ReciboMercaderiaRemisionCompras
             dr = sentRecepcionMercaderia.drDetalleRemision2(Val(TextBox1.Text))
 
             If existeCompro = 0 Then
+                dr.Close()
                 Mensaje("No existe comprobante")
                 TextBox4.Focus()
             Else
@@ -60,6 +61,7 @@ Partial Public Class ReciboMercaderiaRemisionCompras
                     Mensaje("Este comprobante se encuentra anulado, no se puede entregar")
                     TextBox4.Text = ""
                     TextBox4.Focus()
+                    dr.Close()
                     Exit Sub
                 End If
                 If dr.HasRows Then
@@ -73,6 +75,7 @@ Partial Public Class ReciboMercaderiaRemisionCompras
                     Loop
                     dr.Close()
                 Else
+                    dr.Close()
                     controlRecepcionP = False
                 End If
 
@@ -365,10 +368,14 @@ Partial Public Class ReciboMercaderiaRemisionCompras
                         nomImpresora = dr("impresora")
                     Loop
                 Catch ex As Exception
+                    Throw
                 Finally
                     dr.Close()
                 End Try
             Catch ex As Exception
+                Mensaje(ex.Message)
+                dialogo.Dispose()
+                Exit Sub
             End Try
 pasoprueba:
             If nomImpresora = "" Then
@@ -430,10 +437,14 @@ pasoprueba:
                             nomImpresora = dr("impresora")
                         Loop
                     Catch ex As Exception
+                        Throw
                     Finally
                         dr.Close()
                     End Try
                 Catch ex As Exception
+                    Mensaje(ex.Message)
+                    dialogo.Dispose()
+                    Exit Sub
                 End Try
             End If
             If nomImpresora = "" Then
