@@ -103,14 +103,14 @@ Partial Public Class ReciboMercaderiaRemisionCompras
         ' with other keys are ignored.
         For Each nodo1 In archivoDoc.Item("configuration").Item("Usuario")
             If nodo1.Name = "add" Then
-                If nodo1.Attributes.GetNamedItem("key").Value = "Madre" Then
+                If nodo1.Attributes.GetNamedItem("key").Value = "EntregaMercaderiaRemision" Then
                     If nodo1.Attributes.GetNamedItem("value").Value = "1" Then
                         Me.WindowState = FormWindowState.Maximized
                     Else
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If nodo1.Attributes.GetNamedItem("key").Value = "MadreRemisionColor1" Then
+                If nodo1.Attributes.GetNamedItem("key").Value = "EntregaMercaderiaRemisionColor1" Then
                     ' Color.FromName takes a known colour name; an unrecognised name yields a
                     ' colour with all ARGB components 0.
                     TopLeftColor.Color = Drawing.Color.FromName(nodo1.Attributes.GetNamedItem("value").Value.ToString)
