@@ -89,8 +89,8 @@ Partial Public Class ReimpresionMasiva
         TextBox9.Text = ""
         TextBox5.Text = ""
         TextBox6.Text = ""
-        Fecha1.Text = "01/10/2021"
-        Fecha2.Text = "14/10/2021"
+        Fecha1.Text = ""
+        Fecha2.Text = ""
         Label7.Text = ""
         condicion = ""
         codSucursal = 0
@@ -385,7 +385,7 @@ Partial Public Class ReimpresionMasiva
         End If
 
         If TextBox7.Text.Length <> 0 And TextBox8.Text.Length <> 0 Then
-            If TextBox8.Text < TextBox7.Text Then
+            If Val(TextBox8.Tag) < Val(TextBox7.Tag) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....", Nothing)
                 TextBox8.Focus()
                 Return False
