@@ -577,12 +577,17 @@ salirr:
             ImpNotaRemision.SetDataSource(dsimp)
         End If
 
-        'Laimprime
-        ImpNotaRemision.PrintOptions.PrinterName = nomImpresora
+        Try
+            'Laimprime
+            ImpNotaRemision.PrintOptions.PrinterName = nomImpresora
 
-        For i As Integer = 1 To numcopia
-            ImpNotaRemision.PrintToPrinter(1, False, 0, 0)
-        Next
+            For i As Integer = 1 To numcopia
+                ImpNotaRemision.PrintToPrinter(1, False, 0, 0)
+            Next
+        Finally
+            ImpNotaRemision.Close()
+            ImpNotaRemision.Dispose()
+        End Try
     End Sub
     Public Sub ImpEntrega2_HASTA_16092020(ByVal nomImpresora As String)
         Dim RutaEsquemas As String
@@ -884,7 +889,7 @@ salirr:
     Private Sub CargarComprobanteAsociado()
         Try
             Dim numventa As String
-            numventa = Convert.ToString(sentFuncion.ExecuteScalar("SELECT TOP 1 NUMVENTA1 FROM VENTASENTREGA WHERE NUMREMISION = '" & TextBox4.Text.Trim.Replace("'", "''") & "' AND CODEMPRESA = " & EmpCodigo & " AND NUMVENTA1 IS NOT NULL AND LTRIM(RTRIM(NUMVENTA1)) <> ''")).Trim
+            numventa = Convert.ToString(sentFuncion.ExecuteScalar("SELECT TOP 1 NUMVENTA1 FROM VENTASENTREGA WHERE NUMREMISION = '" & TextBox4.Text.Trim.Replace("'", "''") & "' AND CODEMPRESA = " & EmpCodigo & " AND CODCOMPROBANTE = " & Val(TextBox3.Tag) & " AND NUMVENTA1 IS NOT NULL AND LTRIM(RTRIM(NUMVENTA1)) <> ''")).Trim
             If numventa <> "" Then
                 TextBox7.Text = numventa
                 TextBox7.Tag = Val(sentFuncion.ExecuteScalar("SELECT TOP 1 CODVENTA FROM VENTAS WHERE NUMVENTA = '" & numventa.Replace("'", "''") & "' AND CODEMPRESA = " & EmpCodigo))
