@@ -1334,7 +1334,7 @@ Partial Public Class RemisionesDuplicadas
     Private Sub TextBoxTextBox1520_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox20.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TxtMoneda1.Focus()
+                TextBox19.Focus()
             Case Keys.Down
                 TextBox21.Focus()
         End Select
@@ -1388,12 +1388,14 @@ Partial Public Class RemisionesDuplicadas
             ' This field uses the local buscar_tabla dialog, then reloads the chosen row by its
             ' key and binds NUMCODIGO into the text.
             buscar_tabla("RUBROCLIENTE", "DESRUBROCLIENTE", "CODRUBROCLIENTE", "NUMRUBROCLIENTE", 1)
-            TextBox20.DataBindings.Clear()
-            DsDeposito.Dispose() : DsDeposito.Clear()
-            DsDeposito = sentFuncion.DsRecorrerTabla("NUMRUBROCLIENTE", "RUBROCLIENTE", "CODRUBROCLIENTE", Campo_clave_tablas, EmpCodigo)
-            TextBox20.DataBindings.Add(New Binding("Text", DsDeposito, "Table.NUMCODIGO"))
-            Label41.Text = sentFuncion.Descripcion_Tabla("DESRUBROCLIENTE", "RUBROCLIENTE", "CODRUBROCLIENTE", Campo_clave_tablas, EmpCodigo, True)
-            If Label41.Text = "0" Then Label41.Text = ""
+            If Campo_clave_tablas <> 0 Then
+                TextBox20.DataBindings.Clear()
+                DsDeposito.Dispose() : DsDeposito.Clear()
+                DsDeposito = sentFuncion.DsRecorrerTabla("NUMRUBROCLIENTE", "RUBROCLIENTE", "CODRUBROCLIENTE", Campo_clave_tablas, EmpCodigo)
+                TextBox20.DataBindings.Add(New Binding("Text", DsDeposito, "Table.NUMCODIGO"))
+                Label41.Text = sentFuncion.Descripcion_Tabla("DESRUBROCLIENTE", "RUBROCLIENTE", "CODRUBROCLIENTE", Campo_clave_tablas, EmpCodigo, True)
+                If Label41.Text = "0" Then Label41.Text = ""
+            End If
             ' The "*" is swallowed here directly, without zeroing the key.
             e.Handled = True
         End If
@@ -1407,12 +1409,14 @@ Partial Public Class RemisionesDuplicadas
         If keyAscii = 42 Then
             Dim DsDeposito As New DataSet
             buscar_tabla("RUBROCLIENTE", "DESRUBROCLIENTE", "CODRUBROCLIENTE", "NUMRUBROCLIENTE", 1)
-            TextBox21.DataBindings.Clear()
-            DsDeposito.Dispose() : DsDeposito.Clear()
-            DsDeposito = sentFuncion.DsRecorrerTabla("NUMRUBROCLIENTE", "RUBROCLIENTE", "CODRUBROCLIENTE", Campo_clave_tablas, EmpCodigo)
-            TextBox21.DataBindings.Add(New Binding("Text", DsDeposito, "Table.NUMCODIGO"))
-            Label42.Text = sentFuncion.Descripcion_Tabla("DESRUBROCLIENTE", "RUBROCLIENTE", "CODRUBROCLIENTE", Campo_clave_tablas, EmpCodigo, True)
-            If Label42.Text = "0" Then Label42.Text = ""
+            If Campo_clave_tablas <> 0 Then
+                TextBox21.DataBindings.Clear()
+                DsDeposito.Dispose() : DsDeposito.Clear()
+                DsDeposito = sentFuncion.DsRecorrerTabla("NUMRUBROCLIENTE", "RUBROCLIENTE", "CODRUBROCLIENTE", Campo_clave_tablas, EmpCodigo)
+                TextBox21.DataBindings.Add(New Binding("Text", DsDeposito, "Table.NUMCODIGO"))
+                Label42.Text = sentFuncion.Descripcion_Tabla("DESRUBROCLIENTE", "RUBROCLIENTE", "CODRUBROCLIENTE", Campo_clave_tablas, EmpCodigo, True)
+                If Label42.Text = "0" Then Label42.Text = ""
+            End If
             e.Handled = True
         End If
         If keyAscii = 0 Then e.Handled = True
