@@ -35,6 +35,7 @@ Partial Public Class Reparto
                 cnn.Close()
             End Try
         Finally
+            cnn.Close()
         End Try
     End Function
     Private Sub maketables()
@@ -386,7 +387,7 @@ Partial Public Class Reparto
             Dim maximoin2 As Integer = maximo
             For i = 1 To maximoin2
                 ' Option Compare Text makes this match ignore case.
-                If TextBox7.Text = dtDetalle.Rows(i - 1)("NumVenta") Then
+                If TextBox7.Text = DgDetalle.Item(i - 1, 2) Then
                     DgDetalle.Select(i - 1)
                 End If
             Next
