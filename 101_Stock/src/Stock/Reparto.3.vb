@@ -81,7 +81,7 @@ Partial Public Class Reparto
 
                     If flag = False Then
 
-                        For j = 0 To dtVentas.Rows.Count
+                        For j = 0 To dtVentas.Rows.Count - 1
                             If NumVenta = dtVentas.Rows(j).Item("NumVenta") And TipoComprobante = dtVentas.Rows(j).Item("TipoComprobante") Then
                                 dtVentas.Rows(j).Delete()
                                 k = j
