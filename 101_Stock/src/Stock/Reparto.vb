@@ -259,13 +259,13 @@ Partial Public Class Reparto
         If TextBox8.Text = "" Then
             Mensaje("Debe cargar un tipo de comprobante")
             TextBox8.Focus()
-
+            Exit Sub
         End If
         If TextBox8.Tag = 0 Then
             Mensaje("Tipo de Comprobante inexistente..verifique!!")
             TextBox8.Text = ""
             TextBox8.Focus()
-
+            Exit Sub
         End If
         codTipoComprobante = TextBox8.Tag
         TextBox7.Tag = sentFuncion.Validar_Tabla("CODVENTA", "VENTAS", "NUMVENTA", anio, EmpCodigo & " and CODCOMPROBANTE = " & codTipoComprobante & "", True)
@@ -290,6 +290,7 @@ Partial Public Class Reparto
             TIPOCOMPROBANTE = sentFuncion.Descripcion_Tabla("NUMTIPOCOMPRO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", CODCOMPROBANTE, EmpCodigo, True)
 
             Dim dtrDetalles As SqlDataReader = sentReparto.DsDetalles(TextBox7.Tag)
+            Try
             Do While dtrDetalles.Read
                 concomprobante = concomprobante + 1
                 falta = True
@@ -345,7 +346,9 @@ Partial Public Class Reparto
                 TextBox8.Text = ""
                 TextBox8.Focus()
             End If
-            dtrDetalles.Close()
+            Finally
+                dtrDetalles.Close()
+            End Try
 
             MakeStyleVenta()
             MakeStyleDetalle()
@@ -434,7 +437,7 @@ Partial Public Class Reparto
                 TxtMoneda1.Text = ""
 
             Else
-                faltante = dtDetalle.Rows(Linea_2 - 1).Item("Cantidad") - TxtMoneda1.Text
+                faltante = dtDetalle.Rows(Linea_2 - 1).Item("vendidas") - If(cmdGrabar.Text = "&Grabar Mod.", 0, dtDetalle.Rows(Linea_2 - 1).Item("Entregadas")) - TxtMoneda1.Text
                 dtDetalle.Rows(Linea_2 - 1).Item("Cantidad") = TxtMoneda1.Text
                 dtDetalle.Rows(Linea_2 - 1).Item("Faltante") = faltante
                 If dtDetalle.Rows(Linea_2 - 1).Item("Faltante") = 0 Then
