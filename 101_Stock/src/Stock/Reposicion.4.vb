@@ -28,7 +28,7 @@ Partial Public Class Reposicion
         'when either the TopLeftColor or BottomRightColor changes we want to do everything we can to make sure this Form will update it's display
         'so we call the .Refresh method of the form. This kicks off the _Paint event which repaints the forms background in the new colors
         Me.Refresh()
-        ' The name is saved because Configuraciones reads it back with Color.FromName.
+        ' The name is saved because Configuraciones reads it back by name, or as ARGB hex when the colour has no name.
         Color1 = TopLeftColor.Color.Name.ToString() ' Variable global para guardar los colores
         Color2 = BottomRightColor.Color.Name.ToString()
 
@@ -89,10 +89,10 @@ Partial Public Class Reposicion
                 ' Keys are prefixed with the form's Name, so each form in the same file keeps its
                 ' own pair of colours.
                 If oNodoAdd.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    Me.TopLeftColor.Color = Color.FromName(oNodoAdd.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(oNodoAdd.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If oNodoAdd.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    Me.BottomRightColor.Color = Color.FromName(oNodoAdd.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(oNodoAdd.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -397,7 +397,7 @@ Partial Public Class Reposicion
 
         If TextBox4.Text = "" Then
             Mensaje("Ingrese un Número", WinPopup1)
-            TextBox3.Focus()
+            TextBox4.Focus()
             Exit Sub
         End If
         If Fecha1.FechaCadena = "" Then
