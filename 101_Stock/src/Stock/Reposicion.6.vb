@@ -159,6 +159,7 @@ Partial Public Class Reposicion
                     TextBox36.ReadOnly = True
                 Else
                     Fecha3.ReadOnly = False
+                    TextBox36.ReadOnly = False
                 End If
                 dtDatos = JalvoTec.ProductoDatos(Val(TextBox6.Tag))
 
