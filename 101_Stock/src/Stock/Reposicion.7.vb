@@ -20,11 +20,6 @@ Partial Public Class Reposicion
             ' Each stored value comes from editor text, so a field left blank reaches the row as
             ' empty text.
             detReposicion.Rows.Item(Linea - 1).Item("Eliminar") = _Elim
-            If Linea <> 1 Then
-                Dim ROW As DataRow
-                ROW = detReposicion.Rows.Item(Linea)
-                detReposicion.Rows.Remove(ROW)
-            End If
             Linea = 0
             EstadoDetalle = 0
         Else
@@ -312,7 +307,7 @@ Partial Public Class Reposicion
                 celda = New DataGridCell(nroLinea - 1, 0)
                 dgDetalle.CurrentCell = celda
                 dgDetalle.Select(nroLinea - 1)
-                Cell = New DataGridCell(LineaModificada, 0)
+                Cell = New DataGridCell(LineaModificada - 1, 0)
                 dgDetalle.CurrentCell = Cell
             End If
         End If
