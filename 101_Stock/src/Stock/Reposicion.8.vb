@@ -132,12 +132,12 @@ Partial Public Class Reposicion
                         If manejavenc = 1 Then
                             If (detReposicion.Rows(xit - 1)("CODIGO") = TextBox6.Text And detReposicion.Rows(xit - 1)("VENCIMIENTO") = Fecha3.Text And detReposicion.Rows(xit - 1)("LOTE") = TextBox36.Text) Then
                                 EstadoDetalle = 2
-                                Cant33 = Val(detReposicion.Rows(xit - 1)("CANTIDAD")) + Val(TxtMoneda3.Text)
+                                Cant33 = CDec(detReposicion.Rows(xit - 1)("CANTIDAD")) + CDec(TxtMoneda3.Text)
                                 TxtMoneda3.Text = Cant33
-                                TxtMoneda7.Text = Val(detReposicion.Rows(xit - 1)("VENTADIA")) + Val(TxtMoneda7.Text)
-                                TxtMoneda10.Text = Val(detReposicion.Rows(xit - 1)("TRANSFERENCIAS")) + Val(TxtMoneda10.Text)
+                                TxtMoneda7.Text = CDec(detReposicion.Rows(xit - 1)("VENTADIA")) + CDec(TxtMoneda7.Text)
+                                TxtMoneda10.Text = CDec(detReposicion.Rows(xit - 1)("TRANSFERENCIAS")) + CDec(TxtMoneda10.Text)
                                 Try
-                                    Linea = xit - 1
+                                    Linea = xit
                                 Catch ex As Exception
                                     MsgBox(ex.ToString)
                                 End Try
@@ -145,12 +145,12 @@ Partial Public Class Reposicion
                         Else
                             If detReposicion.Rows(xit - 1)("CODIGO") = TextBox6.Text Then
                                 EstadoDetalle = 2
-                                Cant33 = Val(detReposicion.Rows(xit - 1)("CANTIDAD")) + Val(TxtMoneda3.Text)
+                                Cant33 = CDec(detReposicion.Rows(xit - 1)("CANTIDAD")) + CDec(TxtMoneda3.Text)
                                 TxtMoneda3.Text = Cant33
-                                TxtMoneda7.Text = Val(detReposicion.Rows(xit - 1)("VENTADIA")) + Val(TxtMoneda7.Text)
-                                TxtMoneda10.Text = Val(detReposicion.Rows(xit - 1)("TRANSFERENCIAS")) + Val(TxtMoneda10.Text)
+                                TxtMoneda7.Text = CDec(detReposicion.Rows(xit - 1)("VENTADIA")) + CDec(TxtMoneda7.Text)
+                                TxtMoneda10.Text = CDec(detReposicion.Rows(xit - 1)("TRANSFERENCIAS")) + CDec(TxtMoneda10.Text)
                                 Try
-                                    Linea = xit - 1
+                                    Linea = xit
                                 Catch ex As Exception
                                     MsgBox(ex.ToString)
                                 End Try
@@ -183,7 +183,7 @@ Partial Public Class Reposicion
         If CDbl(funcion.Descripcion_Tabla("MANEJAVENC", "PRODUCTOS", "CODPRODUCTO", TextBox6.Tag, EmpCodigo)) = 1 Then
             ext = funcion.ExecuteScalar("SELECT SUM(CANTIDAD) AS EXIST FROM PRODUCTOSUCURSALVENCIMIENTO WHERE CODPRODUCTO = " & TextBox6.Tag & " AND CONVERT(VARCHAR(10),FECHAVCTO,103) LIKE '%" & Fecha3.Text.Substring(3, 7) & "' AND CODSUCURSAL = " & TextBox1.Tag & "")
         Else
-            ext = funcion.ExecuteScalar("SELECT SUM(CANTIDAD) AS EXIST FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = " & TextBox9.Tag & " AND CODSUCURSAL = " & TextBox1.Tag & "")
+            ext = funcion.ExecuteScalar("SELECT SUM(CANTIDAD) AS EXIST FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = " & TextBox6.Tag & " AND CODSUCURSAL = " & TextBox1.Tag & "")
         End If
         TxtMoneda9.Text = ext
         TxtMoneda9.TextoSQL(TxtMoneda9.Text)
