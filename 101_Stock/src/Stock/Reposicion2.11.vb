@@ -15,7 +15,7 @@ Partial Public Class Reposicion2
             Dim diferencia As Integer = DateDiff("d", Fecha2.FechaCadena, Fecha4.FechaCadena)
             ' Equal dates give 0 days, which leaves no sales period. Focus goes back to the Hasta
             ' date.
-            If (diferencia = 0) Then
+            If (diferencia <= 0) Then
                 MsgBox("Debe de haber por lo menos un dia de venta")
                 Fecha4.Focus()
             Else
@@ -33,7 +33,7 @@ Partial Public Class Reposicion2
     End Sub
 
     ''' <summary>
-    ''' Up and Down move to the previous and next field. From Fecha4 the next field is TextBox9, and
+    ''' Up and Down move to the previous and next field. From Fecha4 the next field is TextBox10, and
     ''' Enter goes there too.
     ''' </summary>
     Private Sub Fecha4_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Fecha4.KeyDown
@@ -41,7 +41,7 @@ Partial Public Class Reposicion2
             Case Keys.Up
                 Fecha2.Focus()
             Case Keys.Down
-                TextBox9.Focus()
+                TextBox10.Focus()
         End Select
     End Sub
 
@@ -50,7 +50,7 @@ Partial Public Class Reposicion2
         ' Keys.Enter is 13, the same code as the carriage-return character, so Enter is caught
         ' here.
         If tecla = Keys.Enter Then
-            TextBox9.Focus()
+            TextBox10.Focus()
         End If
         ' A null character is swallowed so that it never reaches the control.
         If tecla = 0 Then e.Handled = True
@@ -62,14 +62,14 @@ Partial Public Class Reposicion2
         If (Fecha2.FechaCadena <> "" And Fecha4.FechaCadena <> "") Then
 
             Dim diferencia As Integer = DateDiff("d", Fecha2.FechaCadena, Fecha4.FechaCadena)
-            If (diferencia = 0) Then
+            If (diferencia <= 0) Then
                 MsgBox("Debe de haber por lo menos un dia de venta")
                 Fecha4.Focus()
             Else
                 TextBox12.Text = CStr(diferencia)
             End If
         Else
-            If (Fecha2.FechaCadena <> "" And Fecha4.FechaCadena <> "") Then
+            If (Fecha2.FechaCadena = "" Or Fecha4.FechaCadena = "") Then
                 MsgBox("Debe ingresar Desde Fecha y Hasta Fecha, de Venta")
                 Fecha2.Focus()
             End If
@@ -99,7 +99,7 @@ Partial Public Class Reposicion2
         If TextBox10.Text.Trim.Length = 0 Then
             Principal.Mensaje("Debe Ingresar Stock a Mantener", Nothing)
             TextBox10.Focus()
-        ElseIf CInt(TextBox10.Text.Trim) <= 0 Then
+        ElseIf Not IsNumeric(TextBox10.Text.Trim) OrElse CInt(TextBox10.Text.Trim) <= 0 Then
             Principal.Mensaje("Debe ser mayor a 0", Nothing)
             TextBox10.Focus()
         End If
@@ -124,9 +124,11 @@ Partial Public Class Reposicion2
         If TextBox11.Text.Trim.Length = 0 Then
             Principal.Mensaje("Debe Ingresar Stock Tope", Nothing)
             TextBox11.Focus()
-        ElseIf CInt(TextBox11.Text.Trim) <= 0 Then
+            Exit Sub
+        ElseIf Not IsNumeric(TextBox11.Text.Trim) OrElse CInt(TextBox11.Text.Trim) <= 0 Then
             Principal.Mensaje("Debe ser mayor a 0", Nothing)
             TextBox11.Focus()
+            Exit Sub
         End If
         ' Only OK loads the period's sales. Cancel leaves the form unchanged.
         If (MsgBox("¿Desea generar la reposicion de este periodo?", MsgBoxStyle.OkCancel, "Reposicion") = MsgBoxResult.Ok) Then
@@ -153,9 +155,9 @@ Partial Public Class Reposicion2
         End If
 
         If (Fecha2.FechaCadena <> "" And Fecha4.FechaCadena <> "") Then
-            ' Equal dates pass this check, although the Validated handlers reject a zero-day
+            ' Equal dates fail this check, as the Validated handlers reject a zero-day
             ' period.
-            If Fecha4.FechaDate < Fecha2.FechaDate Then
+            If Fecha4.FechaDate <= Fecha2.FechaDate Then
                 Principal.Mensaje("La Fecha Desde debe ser menor", Nothing)
                 Fecha2.Focus()
                 Return (False)
