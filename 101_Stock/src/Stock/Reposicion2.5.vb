@@ -16,7 +16,7 @@ Partial Public Class Reposicion2
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
         ' The names are kept so that closing the form can write them to the settings file.
-        ' Configuraciones turns them back into colours with Color.FromName.
+        ' Configuraciones turns them back into colours, named ones with Color.FromName and the rest from their hex value.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -76,11 +76,11 @@ Partial Public Class Reposicion2
                 ' Keys are the form Name followed by Color1 or Color2. Every "add" element needs
                 ' both key and value attributes, because a missing one gives Nothing here.
                 If item.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    TopLeftColor.Color = Color.FromName(item.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(item.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If item.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
 
-                    BottomRightColor.Color = Color.FromName(item.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(item.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
@@ -477,7 +477,7 @@ Partial Public Class Reposicion2
                 Else
                     If TextBox4.Text = "" Then
                         Mensaje("Ingrese un Número", WinPopup1)
-                        TextBox3.Focus()
+                        TextBox4.Focus()
                     Else
                         If Fecha1.FechaCadena = "" Then
                             Mensaje("Ingrese una Fecha", WinPopup1)
