@@ -163,11 +163,16 @@ Partial Public Class Reposicion2
         Dim cant As Integer
         'BUSCO LA FECHA DE ACUERDO A LOS DIAS DE VENTAS
         Mensaje(Fecha1.Mensaje, WinPopup1)
+        If Not IsDate(Fecha1.Text) Then Exit Sub
         Fecha2.Text = CDate(Fecha1.Text).AddDays(-60)
         Fecha4.Text = Fecha1.Text
         cant = DateDiff("d", Fecha2.FechaCadena, Fecha4.FechaCadena)
         TextBox12.Text = cant
         If MsgBox("¿Desea agregar todas las ventas del dia?", MsgBoxStyle.OkCancel, "Reposicion") = MsgBoxResult.Ok Then
+            If Val(TextBox2.Tag & "") = 0 Then
+                Mensaje("Ingrese Sucursal Destino", WinPopup1)
+                Exit Sub
+            End If
 
             If funcion.ExecuteScalar("SELECT ISNULL(CODREPOSICION,0) AS CODREPOSICION FROM REPOSICION WHERE FECHAREPOSICION = '" & Fecha1.FechaCadena & "' AND SUCURSALDESTINO = " & TextBox2.Tag & "") > 0 Then
                 MsgBox("Ya se grabó una Reposición con la fecha de hoy!")
@@ -275,6 +280,11 @@ Partial Public Class Reposicion2
             If manejavenc = 1 Then
                 Dim ultima_dia As Integer
                 Dim fecha As String = Fecha3.Text
+                If Not IsDate(fecha) Then
+                    Mensaje("Debe ingresar fecha de vencimiento", WinPopup1)
+                    Fecha3.Focus()
+                    Exit Sub
+                End If
                 Dim mm As Integer = CDate(fecha).Month
                 Dim yy As Integer = CDate(fecha).Year
                 ultima_dia = DateTime.DaysInMonth(yy, mm)
