@@ -94,7 +94,7 @@ Partial Public Class Reposicion2
                                 TxtMoneda7.Text = Val(detReposicion.Rows(dimension - 1).Item("VENTADIA")) + Val(TxtMoneda7.Text)
                                 TxtMoneda10.Text = Val(detReposicion.Rows(dimension - 1).Item("TRANSFERENCIAS")) + Val(TxtMoneda10.Text)
                                 Try
-                                    Linea = dimension - 1
+                                    Linea = dimension
                                 Catch ex As Exception
                                     MsgBox(ex.ToString)
                                 End Try
@@ -107,7 +107,7 @@ Partial Public Class Reposicion2
                                 TxtMoneda7.Text = Val(detReposicion.Rows(dimension - 1).Item("VENTADIA")) + Val(TxtMoneda7.Text)
                                 TxtMoneda10.Text = Val(detReposicion.Rows(dimension - 1).Item("TRANSFERENCIAS")) + Val(TxtMoneda10.Text)
                                 Try
-                                    Linea = dimension - 1
+                                    Linea = dimension
                                 Catch ex As Exception
                                     MsgBox(ex.ToString)
 
@@ -215,7 +215,7 @@ Partial Public Class Reposicion2
                                 ' added, while quantity and sales are summed.
                                 TxtMoneda10.Text = Val(detReposicion.Rows(dimension - 1).Item("STOCKDIAS"))
                                 Try
-                                    Linea = dimension - 1
+                                    Linea = dimension
                                 Catch ex As Exception
                                     MsgBox(ex.ToString)
                                 End Try
@@ -228,7 +228,7 @@ Partial Public Class Reposicion2
                                 TxtMoneda7.Text = Val(detReposicion.Rows(dimension - 1).Item("CANTIDADVENTA")) + Val(TxtMoneda7.Text)
                                 TxtMoneda10.Text = Val(detReposicion.Rows(dimension - 1).Item("STOCKDIAS"))
                                 Try
-                                    Linea = dimension - 1
+                                    Linea = dimension
                                 Catch ex As Exception
                                     MsgBox(ex.ToString)
 

@@ -164,14 +164,6 @@ Partial Public Class Reposicion2
             detReposicion.Rows(Linea - 1)("Eliminar") = _Elim
             detReposicion.Rows(Linea - 1)("StockDias") = stockDias
 
-            If Linea <> 1 Then
-                Dim fila1 As DataRow
-                ' Remove runs on the row after the edited one, at index Linea, and only when the
-                ' edited line is not the first.
-                fila1 = detReposicion.Rows(Linea)
-                detReposicion.Rows.Remove(fila1)
-            End If
-
             ' Both are reset so the next save appends instead of overwriting.
             Linea = 0
             EstadoDetalle = 0
