@@ -135,16 +135,21 @@ Partial Public Class Reposicion2
         Dim marca As String
         If MsgBox("¿Desea eliminar los detalles seleccionados?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton1, "REPOSICION") = MsgBoxResult.Yes Then
             ds = New DataSet
-            Try
-                For cEliminar = detReposicion.Rows.Count - 1 To 0 Step -1
+            Dim fallo As Boolean = False
+            For cEliminar = detReposicion.Rows.Count - 1 To 0 Step -1
+                Try
+                    If IsDBNull(detReposicion.Rows(cEliminar).Item(14)) Then Continue For
                     marca = detReposicion.Rows(cEliminar).Item(14)
                     If (detReposicion.Rows(cEliminar).Item(14) = True) Then
                         detReposicion.Rows(cEliminar).Delete()
                     End If
-                Next
-            Catch ex As Exception
-
-            End Try
+                Catch ex As Exception
+                    fallo = True
+                End Try
+            Next
+            If fallo Then
+                Mensaje("No se pudieron eliminar todos los detalles seleccionados", WinPopup1)
+            End If
             For cEliminar = 0 To detReposicion.Rows.Count - 1
                 detReposicion.Rows(cEliminar).Item("Lin") = cEliminar + 1
             Next
