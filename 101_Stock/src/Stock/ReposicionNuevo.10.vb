@@ -277,7 +277,7 @@ Partial Public Class ReposicionNuevo
             ' shorter than 10 characters throws.
             Exist = Principal.funcion.ExecuteScalar("SELECT SUM(CANTIDAD) AS EXIST FROM PRODUCTOSUCURSALVENCIMIENTO WHERE CODPRODUCTO = " & CLng(TextBox6.Tag) & " AND CONVERT(VARCHAR(10),FECHAVCTO,103) LIKE '%" & Fecha3.Text.Substring(3, 7).Replace("'", "''") & "' AND CODSUCURSAL = " & CLng(TextBox1.Tag) & "")
         Else
-            Exist = Principal.funcion.ExecuteScalar("SELECT SUM(CANTIDAD) AS EXIST FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = " & CLng(TextBox9.Tag) & " AND CODSUCURSAL = " & CLng(TextBox1.Tag) & "")
+            Exist = Principal.funcion.ExecuteScalar("SELECT SUM(CANTIDAD) AS EXIST FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = " & CLng(TextBox6.Tag) & " AND CODSUCURSAL = " & CLng(TextBox1.Tag) & "")
         End If
         TxtMoneda9.Text = Exist
         TxtMoneda9.TextoSQL(TxtMoneda9.Text)
@@ -299,14 +299,16 @@ Partial Public Class ReposicionNuevo
                 TextBox12.Text = numDias
             End If
         Else
-            If Fecha2.FechaCadena <> "" And Fecha4.FechaCadena <> "" Then
+            If Fecha2.FechaCadena <> "" Or Fecha4.FechaCadena <> "" Then
                 MsgBox("Debe ingresar Desde Fecha y Hasta Fecha, de Venta")
                 Fecha2.Focus()
             End If
         End If
     End Sub
     ''' <summary>
-    ''' Same check as Fecha4_Validated, so editing the start date also refreshes the day count.
+    ''' Same day count as Fecha4_Validated, so editing the start date also refreshes it. The
+    ''' missing-date message shows here only for an empty start date beside an end date, so moving
+    ''' on from the start date to the still empty end date is not stopped.
     ''' </summary>
     Private Sub Fecha2_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Fecha2.Validated
         Dim numDias As Integer
@@ -319,7 +321,7 @@ Partial Public Class ReposicionNuevo
                 TextBox12.Text = numDias
             End If
         Else
-            If Fecha2.FechaCadena <> "" And Fecha4.FechaCadena <> "" Then
+            If Fecha2.FechaCadena = "" And Fecha4.FechaCadena <> "" Then
                 MsgBox("Debe ingresar Desde Fecha y Hasta Fecha, de Venta")
                 Fecha2.Focus()
             End If
