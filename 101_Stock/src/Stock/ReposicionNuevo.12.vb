@@ -251,7 +251,7 @@ Partial Public Class ReposicionNuevo
         MCostoUltimo = detReposicionPos.Rows(Linea - 1).Item("CostoUltimo")
         MCostoPromedio = detReposicionPos.Rows(Linea - 1).Item("CostoPromedio")
         MStockCadena = detReposicionPos.Rows(Linea - 1).Item("StockCadena")
-        MStockDias = detReposicionPos.Rows(Linea - 1).Item("ManejaVenc")
+        MStockDias = detReposicionPos.Rows(Linea - 1).Item("StockDias")
 
         TxtMoneda13.TextoSQL(MStockCadena)
         TxtMoneda4.TextoSQL(MCostoUltimo)
@@ -324,23 +324,22 @@ Partial Public Class ReposicionNuevo
         res = MsgBox("¿Desea eliminar los detalles seleccionados?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "REPOSICION")
         If res = MsgBoxResult.Yes Then
             Dim dst As New DataSet
-            Try
-                ' Walking from the last row down keeps the indexes of rows not yet visited valid
-                ' when Delete takes a row out of the collection.
-                For Linea = detReposicionPos.Rows.Count - 1 To 0 Step -1
+            ' Walking from the last row down keeps the indexes of rows not yet visited valid
+            ' when Delete takes a row out of the collection.
+            For Linea = detReposicionPos.Rows.Count - 1 To 0 Step -1
+                Try
                     ' Column 11 is read by position, not by name, so the positive table must keep
                     ' its Eliminar flag at index 11, as the negative table's column order below
                     ' does.
                     Eliminar = detReposicionPos.Rows(Linea).Item(11)
-                    ' Any exception here, such as a DBNull flag, is swallowed and ends the scan,
-                    ' so rows at lower indexes are left unchecked.
+                    ' Any exception here, such as a DBNull flag, is swallowed and skips only this
+                    ' row, so the scan goes on with the rows at lower indexes.
                     If detReposicionPos.Rows(Linea).Item(11) = True Then
                         detReposicionPos.Rows(Linea).Delete()
                     End If
-
-                Next
-            Catch er
-            End Try
+                Catch er
+                End Try
+            Next
             ' Renumbers Lin to 1..n so it matches row position again, which Linea-based access
             ' relies on.
             For Linea = 0 To detReposicionPos.Rows.Count - 1
