@@ -284,7 +284,6 @@ Partial Public Class ReposicionNuevo
         dtTransferencias = New DataTable("TRANSFERENCIAS")
         Label1.Text = "Origen*"
         Label4.Text = "Destino*"
-        Label4.Text = "Origen*"
         Label6.Text = "Comprobante*"
         Label7.Text = "Número"
         Label8.Text = "Fecha*"
