@@ -20,7 +20,7 @@ Partial Public Class ReposicionNuevo
             Me.TextBox3.Focus()
         ElseIf Me.TextBox4.Text = "" Then
             Mensaje("Ingrese un Número", WinPopup1)
-            Me.TextBox3.Focus()
+            Me.TextBox4.Focus()
         ElseIf Me.Fecha1.FechaCadena = "" Then
             Mensaje("Ingrese una Fecha", WinPopup1)
             Me.Fecha1.Focus()
@@ -61,7 +61,7 @@ Partial Public Class ReposicionNuevo
                     Me.ActualizarTransferibles()
                     ' The stored number may differ from the one typed. The saved number is shown
                     ' to the user so the printed document matches it.
-                    Me.TextBox4.Tag = funcion.Descripcion_Tabla("NUMREPOSICION", "REPOSICION", "CODREPOSICION", Me.TextBox8.Text, EmpCodigo)
+                    Me.TextBox4.Tag = funcion.Descripcion_Tabla("NUMREPOSICION", "ORDENREPOSICION", "CODREPOSICION", Me.TextBox8.Text, EmpCodigo)
                     If Me.TextBox4.Text <> Me.TextBox4.Tag Then
                         Me.TextBox4.Text = Me.TextBox4.Tag
                         Mensaje("Registro grabado con Numero " & Me.TextBox4.Text, WinPopup1)
