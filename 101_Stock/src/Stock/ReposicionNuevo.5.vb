@@ -33,6 +33,10 @@ Partial Public Class ReposicionNuevo
             TxtMoneda1.TextoSQL(TxtMoneda1.Text)
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
         Catch
+            TxtMoneda1.DataBindings.Clear()
+            TxtMoneda2.DataBindings.Clear()
+            TxtMoneda1.Text = ""
+            TxtMoneda2.Text = ""
         Finally
             ' This check runs in Finally, so it runs whether or not the load threw. An empty rate
             ' in either field shows the missing-rate message for the date in Fecha1.
