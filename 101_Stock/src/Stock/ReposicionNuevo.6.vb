@@ -84,6 +84,7 @@ Partial Public Class ReposicionNuevo
                     TextBox36.ReadOnly = True
                 Else
                     Fecha3.ReadOnly = False
+                    TextBox36.ReadOnly = False
                 End If
                 dtDatos = Me.JalvoTec.ProductoDatos(Val(TextBox6.Tag))
                 TextBox7.Text = dtDatos.Rows(0)("DESPRODUCTO")
