@@ -215,13 +215,6 @@ Partial Public Class ReposicionNuevo
             detReposicion.Rows(Linea - 1).Item("Existencia") = Existencia
             detReposicion.Rows(Linea - 1).Item("Eliminar") = _Elim
 
-            If Linea <> 1 AndAlso Linea <> detReposicion.Rows.Count Then 'SI LINEA NO ES 1 Y SI LINEA NO ES LA CANTIDAD DE FILAS QUE EXISTE 
-                ' This local hides the Boolean field _Elim only inside this block. The row is
-                ' fetched at index Linea, not Linea - 1.
-                Dim _Elim As DataRow = detReposicion.Rows(Linea)
-                detReposicion.Rows.Remove(_Elim)
-            End If
-
             ' The state is reset, so the next save appends a new line unless an edit is started
             ' again.
             Linea = 0

@@ -76,7 +76,7 @@ Partial Public Class ReposicionNuevo
                                 TxtMoneda7.Text = Val(detReposicion.Rows(J - 1)("VENTADIA")) + Val(TxtMoneda7.Text)
                                 TxtMoneda10.Text = Val(detReposicion.Rows(J - 1)("TRANSFERENCIAS")) + Val(TxtMoneda10.Text)
                                 Try
-                                    Linea = J - 1
+                                    Linea = J
                                 Catch E
                                     MsgBox(E.ToString)
                                 End Try
@@ -89,7 +89,7 @@ Partial Public Class ReposicionNuevo
                                 TxtMoneda7.Text = Val(detReposicion.Rows(J - 1)("VENTADIA")) + Val(TxtMoneda7.Text)
                                 TxtMoneda10.Text = Val(detReposicion.Rows(J - 1)("TRANSFERENCIAS")) + Val(TxtMoneda10.Text)
                                 Try
-                                    Linea = J - 1
+                                    Linea = J
                                 Catch M
                                     MsgBox(M.ToString)
                                 End Try
