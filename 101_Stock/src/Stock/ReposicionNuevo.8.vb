@@ -59,9 +59,9 @@ Partial Public Class ReposicionNuevo
                 Dim DGridCeldaLinea As New DataGridCell(Linea - 1, 0)
                 dgDetalle.CurrentCell = DGridCeldaLinea
                 dgDetalle.Select(Linea - 1)
-                ' This cell uses LineaModificada without -1, so the current cell ends on the row
-                ' after the edited one.
-                Dim DGridCeldaLinea2 As New DataGridCell(LineaModificada, 0)
+                ' This cell uses LineaModificada with -1, so the current cell stays on the edited
+                ' row.
+                Dim DGridCeldaLinea2 As New DataGridCell(LineaModificada - 1, 0)
                 dgDetalle.CurrentCell = DGridCeldaLinea2
             End If
         Else
@@ -290,7 +290,7 @@ Salida:
                 Fecha3.Focus()
                 Exit Sub
             Else
-                If Not IsDate(Fecha1.FechaCadena) Then
+                If Not IsDate(Fecha3.FechaCadena) Then
                     Fecha3.Focus()
                 Else
                     ' An expiry earlier than or equal to the invoice date only shows a warning;
