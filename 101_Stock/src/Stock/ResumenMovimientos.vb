@@ -23,7 +23,8 @@ Partial Public Class ResumenMovimientos
 
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
-        ' Color.Name is stored because Configuraciones reads it back through Color.FromName.
+        ' Color.Name is stored, a known name or the ARGB hex of a custom colour, because
+        ' Configuraciones reads it back through AColor.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -94,10 +95,10 @@ Partial Public Class ResumenMovimientos
                     End If
                 End If
                 If xnEncontrado.Attributes.GetNamedItem("key").Value = MyClass.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(xnEncontrado.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(xnEncontrado.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If xnEncontrado.Attributes.GetNamedItem("key").Value = MyClass.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(xnEncontrado.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(xnEncontrado.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -358,7 +359,7 @@ Partial Public Class ResumenMovimientos
     Private Sub TextBox19_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox19.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                Fecha2.Focus()
+                TextBox2.Focus()
                 e.Handled = True
             Case Keys.Down
                 TxtMoneda1.Focus()
@@ -538,10 +539,10 @@ Partial Public Class ResumenMovimientos
             TxtMoneda1.TextoSQL(Tabla.Rows(0).Item("COTIZACION1VENTA"))
 
         Catch ex As Exception
-
+            TxtMoneda1.Text = ""
         Finally
             ' A rate of zero counts as missing, the same as an empty field.
-            If TxtMoneda1.Text = 0 Or TxtMoneda1.Text = vbNullString Then
+            If TxtMoneda1.Text = vbNullString OrElse TxtMoneda1.Text = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " _
                         & Fecha2.FechaCadena & " , por favor ingrese una")
             End If
