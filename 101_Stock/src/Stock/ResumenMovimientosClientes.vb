@@ -19,7 +19,8 @@ Partial Class ResumenMovimientosClientes
     Private Sub ColorChanged(ByVal sender As Object, _
  ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged, TopLeftColor.ColorChanged
         Me.Refresh()
-        ' Stored by name so Configuraciones can rebuild them with Color.FromName.
+        ' Stored by name, or as an ARGB hex code for custom colours, so Configuraciones can rebuild
+        ' them with AColor.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -76,10 +77,10 @@ Partial Class ResumenMovimientosClientes
                     End If
                 End If
                 If Hijo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = Color.FromName(Hijo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(Hijo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If Hijo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = Color.FromName(Hijo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(Hijo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -520,7 +521,7 @@ Partial Class ResumenMovimientosClientes
             TxtMoneda1.TextoSQL(mi_DataTable.Rows(0)("COTIZACION1VENTA"))
         Catch ex As Exception
         Finally
-            If TxtMoneda1.Text = 0 Or TxtMoneda1.Text = "" Then
+            If TxtMoneda1.Text = "" OrElse TxtMoneda1.Text = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & Fecha2.FechaCadena & " , por favor ingrese una")
             End If
         End Try
