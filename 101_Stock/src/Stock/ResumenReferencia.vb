@@ -42,7 +42,7 @@ Partial Public Class ResumenReferencia
 
     ''' <summary>
     ''' Handles both pickers. Refresh repaints the gradient at once, and the colour is kept by Name
-    ''' so Configuraciones can rebuild it with Color.FromName.
+    ''' so Configuraciones can rebuild it with AColor.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Refresh()
@@ -106,8 +106,8 @@ Partial Public Class ResumenReferencia
                 End If
                 ' Keys absent from the file leave the designer colours SteelBlue and PapayaWhip in
                 ' place.
-                If nodo.Attributes.GetNamedItem("key").Value = "MovimientoComprasColor1" Then Me.TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
-                If nodo.Attributes.GetNamedItem("key").Value = "MovimientoComprasColor2" Then Me.BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                If nodo.Attributes.GetNamedItem("key").Value = "MovimientoComprasColor1" Then Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                If nodo.Attributes.GetNamedItem("key").Value = "MovimientoComprasColor2" Then Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
             End If
         Next
     End Sub
@@ -724,6 +724,14 @@ Partial Public Class ResumenReferencia
                 Return False
             End If
 
+        End If
+        If TextBox11.Text.Trim.Length <> 0 And
+   TextBox12.Text.Trim.Length <> 0 Then
+            If TextBox11.Text > TextBox12.Text Then
+                Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
+                TextBox12.Focus()
+                Return False
+            End If
         End If
 
         If TextBox3.Text.Trim.Length <> 0 And
