@@ -178,7 +178,7 @@ Partial Public Class RevertirEstadistico
 
         Finally
             ' The same message covers both a failed lookup and a stored rate of zero.
-            If TxtMoneda1.Text = 0 Or TxtMoneda1.Text = "" Then
+            If TxtMoneda1.Text = "" OrElse TxtMoneda1.Text = 0 Then
                 Principal.Mensaje("No existe una cotización cargada para la fecha " & Fecha2.FechaCadena & " , por favor ingrese una")
             End If
         End Try
