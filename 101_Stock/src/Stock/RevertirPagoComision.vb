@@ -94,10 +94,10 @@ Partial Public Class RevertirPagoComision
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If Nodo.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor1" Then
+                If Nodo.Attributes.GetNamedItem("key").Value = "RangoCobranzasVendedorVentaColor1" Then
                     TopLeftColor.Color = Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If Nodo.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor2" Then
+                If Nodo.Attributes.GetNamedItem("key").Value = "RangoCobranzasVendedorVentaColor2" Then
                     BottomRightColor.Color = Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
@@ -394,6 +394,8 @@ Partial Public Class RevertirPagoComision
                 TextBox7.Text = ""
                 TextBox7.Focus()
             End If
+        Else
+            TextBox7.Tag = "0"
         End If
     End Sub
 
