@@ -247,15 +247,17 @@ Partial Public Class RevertirProduccion
         ' Disabling the form stops a second Procesar click or date edit while the reversal runs.
         Me.Enabled = False
 
-        ' The dates go in as their text form (FechaCadena), not as FechaDate.
-        If sentProduccion.RevertirProduccion(Fecha1.FechaCadena, Fecha2.FechaCadena, UsuCodigo, EmpCodigo) Then
-            MsgBox("Proceso terminado", MsgBoxStyle.Information, "Revertir Producción")
-        Else
-            MsgBox("No existen registros para continuar con el Proceso", MsgBoxStyle.Information, "Revertir Producción")
-        End If
-
-        Me.Enabled = True
-        Me.Cursor = Cursors.Default
+        Try
+            ' The dates go in as their text form (FechaCadena), not as FechaDate.
+            If sentProduccion.RevertirProduccion(Fecha1.FechaCadena, Fecha2.FechaCadena, UsuCodigo, EmpCodigo) Then
+                MsgBox("Proceso terminado", MsgBoxStyle.Information, "Revertir Producción")
+            Else
+                MsgBox("No existen registros para continuar con el Proceso", MsgBoxStyle.Information, "Revertir Producción")
+            End If
+        Finally
+            Me.Enabled = True
+            Me.Cursor = Cursors.Default
+        End Try
 
         Fecha1.Focus()
 
