@@ -302,15 +302,17 @@ Partial Public Class RevertirProduccionReceta
         ' Disabling the form keeps a second click from starting another reversal while this one
         ' runs.
         Me.Enabled = False
-
-        ' A False result is reported as no matching records.
-        If sentProduccion.RevertirProduccion(Fecha1.FechaCadena, Fecha2.FechaCadena, TextBox1.Text, TextBox2.Text, UsuCodigo, EmpCodigo) = True Then
-            MsgBox("Proceso terminado", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Revertir Producción")
-        Else
-            MsgBox("No existen registros para continuar con el Proceso", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Revertir Producción")
-        End If
-        Me.Enabled = True
-        Me.Cursor = Cursors.Default
+        Try
+            ' A False result is reported as no matching records.
+            If sentProduccion.RevertirProduccion(Fecha1.FechaCadena, Fecha2.FechaCadena, TextBox1.Text, TextBox2.Text, UsuCodigo, EmpCodigo) = True Then
+                MsgBox("Proceso terminado", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Revertir Producción")
+            Else
+                MsgBox("No existen registros para continuar con el Proceso", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Revertir Producción")
+            End If
+        Finally
+            Me.Enabled = True
+            Me.Cursor = Cursors.Default
+        End Try
         Fecha1.Focus()
     End Sub
 
