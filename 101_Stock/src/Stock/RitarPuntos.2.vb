@@ -119,6 +119,7 @@ Partial Public Class RitarPuntos
         TextBox9.Text = ""
         TextBox10.Text = ""
         Label6.Text = ""
+        TextBox3.Tag = Nothing : TextBox7.Tag = Nothing
         detAjustes.Rows.Clear()
         dgDetalle.TableStyles.Clear()
         dgDetalle.DataSource = Nothing
@@ -264,7 +265,7 @@ Partial Public Class RitarPuntos
 
         If Textbox4.Text = "" Then
             Mensaje("Ingrese un Número", WinPopup1)
-            TextBox3.Focus()
+            Textbox4.Focus()
             Exit Sub
         End If
 
