@@ -99,6 +99,15 @@ Partial Public Class RitarPuntos
         multiplicar = cantidadProducto * Puntaje
         TxtMoneda6.TextoSQL(Math.Round(multiplicar, Candecimales))
 
+        If TxtMoneda6.ValorDecimal > saldopuntos Then
+            Mensaje("La cantidad de puntos a canjear supera a los puntos acumulados", WinPopup1)
+            TxtMoneda3.Text = ""
+            TxtMoneda19.Text = ""
+            TxtMoneda6.Text = ""
+            TxtMoneda3.Focus()
+            Exit Sub
+        End If
+
     End Sub
 
     Public Sub CargarDetalle()
@@ -322,6 +331,7 @@ Partial Public Class RitarPuntos
                     EstadoDetalle = 2
                     _Cantidad = Val(detAjustes.Rows(i - 1)("CANTIDAD")) + Val(TxtMoneda3.Text)
                     TxtMoneda3.Text = CStr(_Cantidad)
+                    TxtMoneda6.TextoSQL(Math.Round(_Cantidad * TxtMoneda19.ValorDecimal, Candecimales))
                     Me.Linea = CInt(dgDetalle.Item(i - 1, 0))
 
                 End If
