@@ -370,12 +370,12 @@ Partial Public Class Rubro
                 TextBox1.ReadOnly = False
                 HabilitarBotones()
                 cmdNuevo.Focus()
-                CargarDatos = True
                 ' After an update the record stays on screen. After an insert the form is cleared
                 ' and moves to the reloaded list.
                 If cmdGrabar.Text = "&Grabar Mod." Then
                     cmdGrabar.Text = "&Grabar"
                 Else
+                    CargarDatos = True
                     Limpiar()
                     VerificarDatos()
                     ' The list has just been reloaded, so this moves to its last row.
@@ -391,12 +391,12 @@ Partial Public Class Rubro
         TextBox1.ReadOnly = False
         HabilitarBotones()
         cmdNuevo.Focus()
-        CargarDatos = True
         ' Cancelling a modification only restores the caption. Cancelling a new record clears the
         ' boxes and reloads the list.
         If cmdGrabar.Text = "&Grabar Mod." Then
             cmdGrabar.Text = "&Grabar"
         Else
+            CargarDatos = True
             Limpiar()
             VerificarDatos()
         End If
@@ -419,6 +419,7 @@ Partial Public Class Rubro
                     Mensaje("Registro no fue Eliminado")
                 End If
             End If
+            mensajeEliminar.Dispose()
         End If
     End Sub
 
