@@ -82,12 +82,12 @@ Partial Public Class SENACSA
 
                     End If
                 End If
-                If oNodo.Attributes.GetNamedItem("key").Value = "MadreColor1" Then
+                If oNodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
                     TopLeftColor.Color = System.Drawing.Color.FromName(oNodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
 
-                If oNodo.Attributes.GetNamedItem("key").Value = "MadreColor2" Then
+                If oNodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
                     BottomRightColor.Color = System.Drawing.Color.FromName(oNodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
