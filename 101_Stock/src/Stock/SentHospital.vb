@@ -38,7 +38,7 @@ Public Class SentHospital
             ' companies, e.g. 7 gives 8. An empty table gives 1. The user and company codes are
             ' Long values joined into the text as plain numbers.
             sql = "DECLARE @CODIGO AS NUMERIC(18) 
-SET @CODIGO = (SELECT ISNULL(MAX(CODHOSPITAL), 0) + 1 FROM HOSPITAL) 
+SET @CODIGO = (SELECT ISNULL(MAX(CODHOSPITAL), 0) + 1 FROM HOSPITAL WITH (UPDLOCK, HOLDLOCK)) 
 INSERT INTO HOSPITAL(CODHOSPITAL, NUMHOSPITAL, DESHOSPITAL, 
 DIRECCION, TELEFONO, CELULAR, 
 CODUSUARIO, CODEMPRESA, FECGRA) 
