@@ -738,8 +738,8 @@ ByVal e As EventArgs) Handles TopLeftColor.ColorChanged,  _
 
         ' APROBADO is only read when a new limit was requested. The limit is rounded to whole
         ' units with banker's rounding: 0.4 and 0.5 both give 0 and show "No solicitado", while
-        ' 1.5 gives 2 and reads the status.
-        If Math.Round(CType(txtLimiteNuevo.Text, Decimal), 0) <> 0 Then
+        ' 1.5 gives 2 and reads the status. An empty limit also shows "No solicitado".
+        If txtLimiteNuevo.Text.Trim <> "" AndAlso Math.Round(CType(txtLimiteNuevo.Text, Decimal), 0) <> 0 Then
             ' Status codes for both requests: 2 is pending, 0 is rejected and 1 is approved. Only
             ' these three are mapped to text.
             lblEstado.DataBindings.Add(New Binding("tag", dtDescripcion, "APROBADO"))
@@ -830,7 +830,7 @@ ByVal e As EventArgs) Handles TopLeftColor.ColorChanged,  _
         txtCreditoAnterior.DataBindings.Add(New Binding("Text", dtDescripcion, "LIMITEANTERIOR"))
         txtLimiteNuevo.DataBindings.Add(New Binding("Text", dtDescripcion, "NUEVOLIMITE"))
         txtSaldo.DataBindings.Add(New Binding("text", dtDescripcion, "SALDOALAPROBAR"))
-        If Math.Round(CType(txtLimiteNuevo.Text, Decimal), 0) <> 0 Then
+        If txtLimiteNuevo.Text.Trim <> "" AndAlso Math.Round(CType(txtLimiteNuevo.Text, Decimal), 0) <> 0 Then
             lblEstado.DataBindings.Add(New Binding("tag", dtDescripcion, "APROBADO"))
             If lblEstado.Tag = 2 Then
                 lblEstado.Text = "Pendiente"
