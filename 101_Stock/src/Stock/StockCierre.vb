@@ -26,7 +26,8 @@ Partial Public Class StockCierre
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles BottomRightColor.ColorChanged, TopLeftColor.ColorChanged
         ' Repaints the form so the new gradient shows at once.
         Me.Refresh()
-        ' Color.Name is stored because Configuraciones rebuilds the colour with Color.FromName.
+        ' Color.Name is stored because Configuraciones rebuilds the colour with AColor, by name or
+        ' from the ARGB hex value that Color.Name gives for a colour with no known name.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
 
@@ -71,10 +72,10 @@ Partial Public Class StockCierre
                     End If
                 End If
                 If ValorTemp.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = Drawing.Color.FromName(ValorTemp.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(ValorTemp.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If ValorTemp.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = Drawing.Color.FromName(ValorTemp.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(ValorTemp.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
