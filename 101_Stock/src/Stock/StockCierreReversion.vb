@@ -25,8 +25,7 @@ Partial Public Class StockCierreReversion
 
         Me.Refresh()
         ' These names are written to the settings file on closing and read back with
-        ' Color.FromName. They are only set here, so they stay unset unless a picker colour
-        ' changes.
+        ' Color.FromName. They are set here and again from the pickers on closing.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -108,6 +107,8 @@ Partial Public Class StockCierreReversion
         'Control para setear color de fondo
         Dim element2 As XmlNode
 
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
         ' Only keys already in the file are updated; none are added, so a key missing from the
         ' file is never saved.
         For Each element2 In doc2("configuration")("Usuario")
