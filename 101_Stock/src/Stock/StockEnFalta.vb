@@ -95,12 +95,13 @@ Partial Public Class StockEnFalta
             Using cc = New SqlCommand(sql, sqlc)
 
                 For Each row As DataRow In dt.Rows
+                    cc.Parameters.Clear()
                     cc.Parameters.AddWithValue("@CODPRODUCTO", row("CODIGO"))
                     cc.Parameters.AddWithValue("@CODUSUARIO", row("NUMCODIGO"))
-                    cc.Parameters.AddWithValue("@CODEMPRESA", row("CODIGO"))
-                    cc.Parameters.AddWithValue("@CODSUCURSAL", row("CODIGO"))
-                    cc.Parameters.AddWithValue("@FECHAFALTA", row("CODIGO"))
-                    cc.Parameters.AddWithValue("@FALTA", row("CODIGO"))
+                    cc.Parameters.AddWithValue("@CODEMPRESA", Principal.EmpCodigo)
+                    cc.Parameters.AddWithValue("@CODSUCURSAL", Principal.SucCodigo)
+                    cc.Parameters.AddWithValue("@FECHAFALTA", Date.Now)
+                    cc.Parameters.AddWithValue("@FALTA", 1)
 
                     cc.ExecuteNonQuery()
                 Next
@@ -420,8 +421,9 @@ Partial Public Class StockEnFalta
 
     Public Sub AbreForm(formulario As MetroFramework.Forms.MetroForm)
         Dim i As Integer
-        For i = 0 To MdiChildren.Length - 1 Step 1
-            With MdiChildren(i)
+        Dim hijos As Form() = If(ParentForm IsNot Nothing, ParentForm.MdiChildren, MdiChildren)
+        For i = 0 To hijos.Length - 1 Step 1
+            With hijos(i)
                 If .Name Is formulario.Name Then
                     ' When a form with the same name is already open, the new instance is thrown
                     ' away and the open one gets focus.
@@ -466,7 +468,7 @@ Partial Public Class StockEnFalta
             If CargarSeleccionados.Rows.Count > 0 Then
                 Call InsertarEnFalta(dtSeleccionados, 0, 1)
             Else
-                If TextBox1.Tag IsNot Nothing Then
+                If TextBox1.Text <> "" Then
                     Call InsertarEnFalta(DtVacio, 0, 1, TextBox1.Text)
                     TextBox1.Text = ""
                 Else
@@ -555,6 +557,7 @@ Partial Public Class StockEnFalta
         If dt.Rows.Count > 0 Then
             DGproducto.ReadOnly = True
         Else
+            DGproducto.ReadOnly = False
             ReadOnlyDatagrid()
         End If
     End Sub
