@@ -99,7 +99,7 @@ Partial Public Class StockValorizadoCompras
         If KeyAscii = 42 Then
             ' The LEFT JOINs keep products without a line or brand in the list. Only rows with
             ' PRODUCTOACTIVO = 1 are offered. Style 103 shows the entry date as day/month/year.
-            Call Buscar_Tabla("PRODUCTOS P LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN MARCA M ON M.CODMARCA = P.CODMARCA", "RTRIM(DESPRODUCTO) +' '+ DESMARCA",
+            Call Buscar_Tabla("PRODUCTOS P LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN MARCA M ON M.CODMARCA = P.CODMARCA", "RTRIM(DESPRODUCTO) +' '+ ISNULL(DESMARCA, '')",
                                 "CODPRODUCTO", "CODIGOBARRA", "Buscar Productos", "PRODUCTOACTIVO = 1 AND P.CODEMPRESA = ", "", "", "CODIGOORIGINAL", "Código Original",
                                 "CONVERT(VARCHAR, FECHAINGRESO, 103)", "Ingreso", "DESMARCA", "MARCA", "DESLINEA", "LINEA", "")
             If Not Campo_clave_tablas = 0 Then
@@ -126,7 +126,7 @@ Partial Public Class StockValorizadoCompras
         If KeyAscii = 42 Then
             ' This is the same product lookup as TextBox1, so both ends of the product range are
             ' picked from the same list.
-            Call Buscar_Tabla("PRODUCTOS P LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN MARCA M ON M.CODMARCA = P.CODMARCA", "RTRIM(DESPRODUCTO) +' '+ DESMARCA",
+            Call Buscar_Tabla("PRODUCTOS P LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN MARCA M ON M.CODMARCA = P.CODMARCA", "RTRIM(DESPRODUCTO) +' '+ ISNULL(DESMARCA, '')",
                                 "CODPRODUCTO", "CODIGOBARRA", "Buscar Productos", "PRODUCTOACTIVO = 1 AND P.CODEMPRESA = ", "", "", "CODIGOORIGINAL", "Código Original",
                                  "CONVERT(VARCHAR, FECHAINGRESO, 103)", "Ingreso", "DESMARCA", "MARCA", "DESLINEA", "LINEA", "")
             If Not Campo_clave_tablas = 0 Then
