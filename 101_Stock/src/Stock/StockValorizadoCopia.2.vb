@@ -152,7 +152,7 @@ Partial Public Class StockValorizadoCopia
         Me.Label41.Text = "Hasta Fecha"
         Me.Label38.Text = "Moneda"
         Me.Label39.Text = "Cotización"
-        Me.Label23.Text = "Desde Unidad" : Me.Label25.Text = "Desde Unidad"
+        Me.Label23.Text = "Desde Unidad" : Me.Label25.Text = "Hasta Unidad"
         Me.Label27.Text = "Desde Cuenta" : Me.Label29.Text = "Hasta Cuenta"
         Me.Label30.Text = "Tipo EXISTENCIA"
         Me.FlatCheckBox1.Text = "Título en Todas las Páginas"
