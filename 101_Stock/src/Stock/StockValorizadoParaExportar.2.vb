@@ -291,7 +291,7 @@ Partial Public Class StockValorizadoParaExportar
 
         Catch ex As Exception
         Finally
-            If TxtMoneda1.text = 0 Or TxtMoneda1.text = "" Then
+            If TxtMoneda1.text = "" OrElse TxtMoneda1.text = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & Fecha2.FechaCadena & " , por favor ingrese una", Nothing)
             End If
         End Try
