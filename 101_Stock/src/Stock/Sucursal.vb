@@ -249,6 +249,7 @@ Partial Public Class Sucursal
         ' TextBox1 holds the internal branch code used by Modificar and Eliminar; it stays hidden.
         Me.TextBox1.Visible = False
         Me.txtCiudadSet.Text = ""
+        Me.txtCiudadSet.Tag = 0
         Me.txtNroContrato.Text = ""
         Me.txtShoppingURL.Text = ""
         Me.txtNroCasa.Text = ""
