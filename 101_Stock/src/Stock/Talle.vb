@@ -29,7 +29,7 @@ Partial Public Class Talle
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Refresh()
         ' These names are what Color_Closing writes to the settings file, and Configuraciones
-        ' reads them back with Color.FromName.
+        ' reads them back with AColor.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -70,8 +70,8 @@ Partial Public Class Talle
                         WindowState = FormWindowState.Normal
                     End If
                 End If
-                If myNode.Attributes.GetNamedItem("key").Value = "TalleColor1" Then TopLeftColor.Color = Color.FromName(myNode.Attributes.GetNamedItem("value").Value.ToString)
-                If myNode.Attributes.GetNamedItem("key").Value = "TalleColor2" Then BottomRightColor.Color = Color.FromName(myNode.Attributes.GetNamedItem("value").Value.ToString)
+                If myNode.Attributes.GetNamedItem("key").Value = "TalleColor1" Then TopLeftColor.Color = Global.Funcion.Funcion.AColor(myNode.Attributes.GetNamedItem("value").Value.ToString)
+                If myNode.Attributes.GetNamedItem("key").Value = "TalleColor2" Then BottomRightColor.Color = Global.Funcion.Funcion.AColor(myNode.Attributes.GetNamedItem("value").Value.ToString)
             End If
         Next
     End Sub
@@ -373,6 +373,7 @@ Partial Public Class Talle
                     Mensaje("Registro no fue Eliminado")
                 End If
             End If
+            box.Dispose()
         End If
     End Sub
     Sub Primero()
