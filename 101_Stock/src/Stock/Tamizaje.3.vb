@@ -395,7 +395,7 @@ Partial Public Class Tamizaje
                 Exit Sub
             End If
 
-            Textbox4.Tag = funcion.Descripcion_Tabla("CODTAMIZAJE", "TAMIZAJE", "CODTAMIZAJE", TextBox1.Text, CStr(EmpCodigo))
+            Textbox4.Tag = funcion.Descripcion_Tabla("NUMTAMIZAJE", "TAMIZAJE", "CODTAMIZAJE", TextBox1.Text, CStr(EmpCodigo))
             If Textbox4.Text <> Textbox4.Tag Then
                 Textbox4.Text = Textbox4.Tag
                 Mensaje("Registro grabado con Numero " & Textbox4.Text, WinPopup1)
