@@ -316,14 +316,13 @@ Partial Public Class Tamizaje
 
     Private Sub txtFocus_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFocus.GotFocus
         ' txtFocus works as a command slot. Pressing Enter in TextBox12 writes "linea" here and
-        ' focuses it. The text is rewritten before agregarDetalle runs, so the second If also
-        ' matches in the same call and prepares a blank entry.
+        ' focuses it. The text is rewritten before agregarDetalle runs, and agregarDetalle clears
+        ' the editors itself only when the save succeeds.
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
             TextBox9.Focus()
-        End If
-        If txtFocus.Text = "agregarNuevoDetalle()" Then
+        ElseIf txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
@@ -666,9 +665,11 @@ Partial Public Class Tamizaje
     Private Sub Fecha2_Validated(sender As Object, e As EventArgs) Handles Fecha2.Validated
         If IsDate(Fecha2.Text) Then
             TextBox15.Text = ""
-            ' DateDiff with DateInterval.Year counts calendar year boundaries crossed, not full
-            ' years lived. Someone born on the last day of a year shows 1 on the next day.
-            TextBox15.Text = DateDiff(DateInterval.Year, Fecha2.FechaDate, Date.Today)
+            ' DateDiff with DateInterval.Year counts calendar year boundaries crossed, so one is
+            ' taken off while this year's birthday is still ahead.
+            Dim edad As Long = DateDiff(DateInterval.Year, Fecha2.FechaDate, Date.Today)
+            If CDate(Fecha2.FechaDate).AddYears(CInt(edad)) > Date.Today Then edad -= 1
+            TextBox15.Text = edad
         Else
             ' An unparseable date clears both the date and the age instead of keeping partial
             ' input.
