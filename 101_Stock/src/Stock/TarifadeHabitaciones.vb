@@ -66,9 +66,11 @@ Partial Public Class TarifadeHabitaciones
                     End If
                 End If
                 If dato.Attributes.GetNamedItem("key").Value = Name.ToString & "Color1" Then
+                    color1 = dato.Attributes.GetNamedItem("value").Value.ToString
                     TopLeftColor.Color = System.Drawing.Color.FromName(dato.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If dato.Attributes.GetNamedItem("key").Value = Name.ToString & "Color2" Then
+                    color2 = dato.Attributes.GetNamedItem("value").Value.ToString
                     BottomRightColor.Color = System.Drawing.Color.FromName(dato.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
@@ -359,6 +361,7 @@ Partial Public Class TarifadeHabitaciones
                         Mensaje("Registro no fue Eliminado", WinPopup1)
                     End If
                 End If
+                frm.Dispose()
             End If
             cmdNuevo.Focus()
         End If
@@ -448,7 +451,7 @@ Partial Public Class TarifadeHabitaciones
         TextBox1.DataBindings.Add(New Binding("Text", dtDescripcion, "TIEMPOBASE"))
         TextBox2.DataBindings.Add(New Binding("Text", dtDescripcion, "TIEMPOBASEPROMOCIONAL"))
         TextBox3.DataBindings.Add(New Binding("Text", dtDescripcion, "TIEMPOADICIONAL"))
-        TextBox4.DataBindings.Add(New Binding("Tag", dtCodigo, "CODTIPOHABITACION"))
+        TextBox4.Tag = sucursal
         TextBox4.DataBindings.Add(New Binding("Text", dtDescripcion, "NUMTIPOHABITACION"))
         Label5.DataBindings.Add(New Binding("Text", dtDescripcion, "DESTIPOHABITACION"))
         TextBox1.DataBindings.Clear()
