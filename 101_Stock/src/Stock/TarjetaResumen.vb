@@ -26,7 +26,8 @@ Partial Public Class TarjetaResumen
 
     ''' <summary>
     ''' The colour names kept here are what _Closing writes back, and Configuraciones reads them
-    ''' with Color.FromName. A named colour such as "SteelBlue" survives the round trip.
+    ''' with AColor. A named colour such as "SteelBlue" survives the round trip, and so does
+    ''' the hex name of a custom colour.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
@@ -80,10 +81,10 @@ Partial Public Class TarjetaResumen
                     End If
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString())
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString())
                 End If
             End If
         Next
