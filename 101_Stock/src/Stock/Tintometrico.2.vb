@@ -108,6 +108,7 @@ Partial Public Class Tintometrico
         ' A key of zero is treated as no selection, and nothing is loaded.
         If Campo_clave_tablas <> 0 Then
             TextBox1.Text = Campo_clave_tablas
+            TextBox100.Tag = Campo_clave_tablas
             AsignarDataBindsBuscar(TextBox1.Text)
             Me.CargarDatos = True
             CargarDetalle(Campo_clave_tablas)
