@@ -212,14 +212,13 @@ Partial Public Class Tintometrico
                 ' When the customer code is read-only, Down skips the customer and preparer boxes
                 ' and goes straight to the total.
                 If TextBox4.ReadOnly Then
-                    ' Total = price x quantity; for example, 250 x 3 gives "750". The text boxes
-                    ' are converted to numbers implicitly, so an empty or non-numeric box throws
-                    ' here.
-                    TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
+                    ' Total = price x quantity; for example, 250 x 3 gives "750". An empty box
+                    ' leaves the total as it is.
+                    If TxtMoneda1.Text <> "" AndAlso TxtMoneda5.Text <> "" Then TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
                     TxtMoneda2.Focus()
                 Else
                     TextBox4.Focus()
-                    TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
+                    If TxtMoneda1.Text <> "" AndAlso TxtMoneda5.Text <> "" Then TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
                 End If
         End Select
 
@@ -243,7 +242,7 @@ Partial Public Class Tintometrico
             Case Keys.Down
                 ' The total is recalculated here as well, because leaving the preparer box with
                 ' Down lands on the total.
-                Me.TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
+                If TxtMoneda1.Text <> "" AndAlso TxtMoneda5.Text <> "" Then Me.TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
                 TxtMoneda2.Focus()
         End Select
     End Sub
@@ -412,10 +411,10 @@ Partial Public Class Tintometrico
         Else
             If KeyAscii = 13 Then
                 If TextBox4.ReadOnly Then
-                    Me.TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
+                    If TxtMoneda1.Text <> "" AndAlso TxtMoneda5.Text <> "" Then Me.TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
                     TxtMoneda2.Focus()
                 Else
-                    TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
+                    If TxtMoneda1.Text <> "" AndAlso TxtMoneda5.Text <> "" Then TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
                     TextBox4.Focus()
                 End If
             End If
@@ -527,8 +526,8 @@ Partial Public Class Tintometrico
         Else
             If KeyAscii = 13 Then
                 ' The line amount is TxtMoneda3 x TxtMoneda4; for example, 120 x 2 gives 240. An
-                ' empty quantity skips the calculation. Enter does not move focus from this box.
-                If Me.TxtMoneda4.Text <> "" Then Me.TxtMoneda6.Text = Me.TxtMoneda3.Text * TxtMoneda4.Text
+                ' empty quantity or amount skips the calculation. Enter does not move focus from this box.
+                If Me.TxtMoneda4.Text <> "" AndAlso Me.TxtMoneda3.Text <> "" Then Me.TxtMoneda6.Text = Me.TxtMoneda3.Text * TxtMoneda4.Text
             End If
         End If
 
