@@ -411,7 +411,8 @@ Partial Public Class Tintometrico
                     TextBox2.Text = numero
                 End If
             Loop
-        Catch
+        Catch ex As Exception
+            Principal.Mensaje(ex.Message)
         Finally
             ' The reader is closed even when reading fails, so the connection behind it is not
             ' held open.
