@@ -80,10 +80,9 @@ Partial Public Class TintometricoJalralia
                         TextBox16.Focus()
                         Exit Sub
                     End If
-                    ' Thousand and decimal separators are both stripped, so "1.500.000" reads as
-                    ' 1500000 but "1.500,50" reads as 150050. An empty field makes Convert.ToInt64
-                    ' throw, and a value above 2,147,483,647 makes CInt overflow.
-                    Dim montoLimite As Integer = CInt(Convert.ToInt64(TxtMoneda25.Text.Replace(".", "").Replace(",", "")))
+                    ' The limit is read from the value behind the shown text, so "1.500,50" reads
+                    ' as 1500.50.
+                    Dim montoLimite As Decimal = TxtMoneda25.ValorDecimal
                     total = 0
                     Dim importe As Decimal
                     Dim cambio As Decimal = 1
@@ -420,8 +419,8 @@ Partial Public Class TintometricoJalralia
                 TextBox17.Focus()
 
             Case Keys.Down
-                ' TxtMoneda2 is cleared only when both source fields are empty.
-                If TxtMoneda1.Text = "" And TxtMoneda5.Text = "" Then
+                ' TxtMoneda2 is cleared when either source field is empty.
+                If TxtMoneda1.Text = "" Or TxtMoneda5.Text = "" Then
                     TxtMoneda2.Text = ""
                 Else
                     TxtMoneda2.Text = CDbl(TxtMoneda1.Text) * CDbl(TxtMoneda5.Text)
