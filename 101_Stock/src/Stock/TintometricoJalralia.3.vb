@@ -48,7 +48,7 @@ Partial Public Class TintometricoJalralia
             KeyAscii = 0
         Else
             If KeyAscii = 13 Then
-                If TxtMoneda4.Text <> "" Then
+                If TxtMoneda4.Text <> "" AndAlso TxtMoneda3.Text <> "" Then
                     TxtMoneda6.Text = CDbl(TxtMoneda3.Text) * CDbl(TxtMoneda4.Text)
                 End If
             End If
@@ -116,6 +116,7 @@ Partial Public Class TintometricoJalralia
                     Else
                         TextBox4.Focus()
                     End If
+                    Exit Sub
                 Else
 
                     Dim RucCliente As String = ""
@@ -169,6 +170,7 @@ Partial Public Class TintometricoJalralia
                     If Not Val(Principal.funcion.ExecuteScalar("SELECT ISNULL(DIACIERRE,32) FROM CLIENTES WHERE CODCLIENTE = " & TextBox4.Tag & "  ")) > Val(DIAEMISION) Then
                         MsgBox("Este cliente no puede ser Facturado debido a que se encuentra con cierre administrativo", MsgBoxStyle.Information, "Cliente Inactivo")
                         Me.Close()
+                        Exit Sub
                     End If
 
                     'Proceso para solicitar Correo y Telefono
@@ -190,12 +192,14 @@ Partial Public Class TintometricoJalralia
                         If TelefonoCliente = "" Or TelefonoCliente = "0" Or TelefonoCliente.Length < 6 Then
                             MsgBox("El cliente no tiene registrado celular", MsgBoxStyle.Information, "Solicite Teléfono o Celular")
                             CargarCliente()
+                            Exit Sub
                         End If
 
                         If EmailCliente = "" Then
                             If EmailCliente2 = "" And EmailclienteSet = "" Then
                                 MsgBox("El cliente no tiene CORREO", MsgBoxStyle.Information, "Solicite Correo Electroncio")
                                 CargarCliente()
+                                Exit Sub
                             End If
                         End If
                     End If
@@ -242,6 +246,7 @@ Partial Public Class TintometricoJalralia
         End If
         TxtMoneda32.Text = SaldoCtaCte
         TxtMoneda32.TextoSQL(TxtMoneda32.Text)
+        If cmdGrabar.Enabled = False Or TextBox4.Text = "" Then Exit Sub
 
         Dim c As New frmMensaje
         c.lblMensaje.Text = "Esta factura sera credito?"
@@ -283,6 +288,7 @@ Partial Public Class TintometricoJalralia
             TextBox28.Text = "EFE"
             Label56.Text = "EFECTIVO"
         End If
+        c.Dispose()
     End Sub
 
     Private Sub TextBox6_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox6.Validated
