@@ -190,7 +190,8 @@ Partial Public Class TintometricoJalralia
                 End If
 
             End While
-        Catch
+        Catch ex As Exception
+            Mensaje("Error al leer el último número de orden: " & ex.Message)
         Finally
             dr.Close()
         End Try
@@ -244,13 +245,14 @@ Partial Public Class TintometricoJalralia
             Label28.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox13.Text, EmpCodigo)
             TextBox14.Text = sentVentas.recuperarTimbrado(CStr(SucCodigo), CStr(TextBox13.Tag), IpMaquina, EmpCodigo)
 
-            If TextBox14.Text = 0 Or TextBox14.Text = "" Then
+            If TextBox14.Text = "" OrElse TextBox14.Text = 0 Then
                 Mensaje("Este comprobante no tiene asignado un nro de Timbrado, por favor verifique")
 
                 TextBox13.Text = ""
                 TextBox13.Tag = 0
                 Label28.Text = ""
                 TextBox13.Focus()
+                Exit Sub
 
             End If
 
@@ -273,6 +275,7 @@ Partial Public Class TintometricoJalralia
                 TextBox13.Tag = 0
                 TextBox13.Text = ""
                 TextBox13.Focus()
+                Exit Sub
             End If
             nomImpresora = ""
 
@@ -291,7 +294,9 @@ Partial Public Class TintometricoJalralia
                         End If
 
                     End While
-                Catch
+                Catch ex As Exception
+                    Mensaje("Error al leer la secuencia del comprobante: " & ex.Message)
+                    TextBox2.Text = ""
                 Finally
                     dr.Close()
                 End Try
@@ -299,12 +304,14 @@ Partial Public Class TintometricoJalralia
             End Try
 
             numSucursalPertenece = sentFuncion.Descripcion_Tabla("NUMSUCURSAL", "SUCURSAL", "CODSUCURSAL", CStr(SucCodigo), EmpCodigo)
-            TextBox2.Text = numSucursalPertenece & NroTimbrado & TextBox2.Text.PadLeft(7, "0"c)
+            If TextBox2.Text <> "" Then
+                TextBox2.Text = numSucursalPertenece & NroTimbrado & TextBox2.Text.PadLeft(7, "0"c)
+            End If
 
             validez = funcion.Descripcion_Tabla("CONVERT(VARCHAR(10),VALIDEZ,103)", "DETPC", " IP = " & IpMaquina & " AND CODSUCURSAL = " & SucCodigo & "  and CODCOMPROBANTE", codcompro, EmpCodigo)
 
             If validez <> "0" Then
-                If Fecha1.Text.Trim > CDate(validez) And validez <> "" Then
+                If validez <> "" AndAlso Fecha1.Text.Trim > CDate(validez) Then
                     MsgBox("La fecha del Numero de Timbrado de este comprobante ha pasado su fecha de validez, " & vbCrLf & " favor verificar el mismo", MsgBoxStyle.Critical, "ATENCIÓN")
                     TextBox2.Text = ""
                     TextBox13.Focus()
@@ -320,6 +327,7 @@ Partial Public Class TintometricoJalralia
                 TextBox13.Text = ""
                 Label28.Text = ""
                 TextBox13.Focus()
+                Exit Sub
 
             End If
 
