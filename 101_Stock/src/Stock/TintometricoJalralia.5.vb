@@ -80,6 +80,7 @@ Partial Public Class TintometricoJalralia
                         End If
                     End If
                 End If
+                dr.Close()
             End If
         Else
             Mensaje("Favor ingresar un producto para la facturación")
@@ -225,6 +226,7 @@ Partial Public Class TintometricoJalralia
         Catch ex As Exception
             Mensaje("Error al imprimir comprobante")
         End Try
+        report.Dispose()
     End Sub
     Public Sub Impfactura(ByVal nomImpresora As String)
         Dim p As New Funcion.Sistema
@@ -260,6 +262,7 @@ Partial Public Class TintometricoJalralia
         Catch ex As Exception
             MsgBox("Error al imprimir comprobante error : " & ex.ToString)
         End Try
+        report.Dispose()
     End Sub
 #End Region
     Private Sub TextBox2_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.Validated
@@ -584,7 +587,8 @@ Partial Public Class TintometricoJalralia
             End If
 
         Catch ex As Exception
-
+            Button1.Enabled = True
+            Mensaje("No se pudo enviar el correo: " & ex.Message)
         End Try
 
     End Sub
