@@ -49,6 +49,7 @@ Partial Public Class TintometricoJalralia
             End While
             dr.Close()
         Else
+            dr.Close()
             mostrarCantidad = False
 
         End If
@@ -141,7 +142,7 @@ Partial Public Class TintometricoJalralia
             Mensaje(sentFuncion.validacion_codigo_tabla_dependiente(cmdGrabar, TextBox28, Label56, "CODFORCOBRO", "TIPOFORMACOBRO", "DESFORCOBRO", "CAJA = 1 And NUMFORCOBRO", EmpCodigo))
             Dim retornoVal As Short
             If TextBox28.Text = "CHE" Then
-                retornoVal = sentFuncion.Validar_Tabla("MANEJACHEQUE", "CLIENTES", "CODCLIENTE", TextBox2.Tag, EmpCodigo, "")
+                retornoVal = sentFuncion.Validar_Tabla("MANEJACHEQUE", "CLIENTES", "CODCLIENTE", TextBox4.Tag, EmpCodigo, "")
                 If retornoVal <> 1 Then
                     Mensaje("EL CLIENTE NO OPERA CON CHEQUES VERIFIQUE!!!")
                     TextBox28.Text = ""
@@ -151,7 +152,7 @@ Partial Public Class TintometricoJalralia
                     Exit Sub
                 End If
             ElseIf TextBox28.Text = "DIFER" Then
-                retornoVal = sentFuncion.Validar_Tabla("MANEJACHEQUE", "CLIENTES", "CODCLIENTE", TextBox2.Tag, EmpCodigo, "")
+                retornoVal = sentFuncion.Validar_Tabla("MANEJACHEQUE", "CLIENTES", "CODCLIENTE", TextBox4.Tag, EmpCodigo, "")
                 If retornoVal <> 1 Then
                     Mensaje("EL CLIENTE NO OPERA CON CHEQUES VERIFIQUE!!!")
                     TextBox28.Text = ""
@@ -161,7 +162,7 @@ Partial Public Class TintometricoJalralia
                     Exit Sub
                 End If
             ElseIf TextBox28.Text = "ECHE" Then
-                retornoVal = sentFuncion.Validar_Tabla("MANEJACHEQUE", "CLIENTES", "CODCLIENTE", TextBox2.Tag, EmpCodigo, "")
+                retornoVal = sentFuncion.Validar_Tabla("MANEJACHEQUE", "CLIENTES", "CODCLIENTE", TextBox4.Tag, EmpCodigo, "")
                 If retornoVal <> 1 Then
                     Mensaje("EL CLIENTE NO OPERA CON CHEQUES VERIFIQUE!!!")
                     TextBox28.Text = ""
@@ -171,7 +172,7 @@ Partial Public Class TintometricoJalralia
                     Exit Sub
                 End If
             End If
-            bloqueado = sentFuncion.Validar_Tabla("ISNULL(BLOQUEADO,0)", "CLIENTES", "CODCLIENTE", TextBox2.Tag, EmpCodigo, "")
+            bloqueado = sentFuncion.Validar_Tabla("ISNULL(BLOQUEADO,0)", "CLIENTES", "CODCLIENTE", TextBox4.Tag, EmpCodigo, "")
             If bloqueado = 1 Then
                 If TextBox28.Text <> "CHE" Then
                     If TextBox28.Text <> "EFE" Then
@@ -341,6 +342,7 @@ Partial Public Class TintometricoJalralia
         End If
     End Sub
     Public Sub ImprimirComprobante2(ByVal codventa As Long)
+        Dim ImpSal As impFacturaTintoFE = Nothing
         Try
             Dim Sist As New Funcion.Sistema
             Dim sentInf As New SentInformes.Informes
@@ -353,7 +355,7 @@ Partial Public Class TintometricoJalralia
                     Origen_ = Origen_.Substring(0, Origen_.Length - 4)
                 End If
 
-                Dim ImpSal As New impFacturaTintoFE
+                ImpSal = New impFacturaTintoFE
                 Dim impresora1 As String = " "
                 Dim impresora2 As String = ""
                 Dim impresora3 As String = ""
@@ -398,6 +400,7 @@ Partial Public Class TintometricoJalralia
             Loop While i <= 3
 
         Catch ex As Exception
+            If ImpSal IsNot Nothing Then ImpSal.Dispose()
             MsgBox("Error!! " & ex.Message)
         End Try
     End Sub
