@@ -252,8 +252,9 @@ Partial Public Class Tintometriconofake
         End While
         dr.Close()
 
-        ' minimafecha is not cleared here, so when both counts are 0 it keeps the value from an
-        ' earlier call. Otherwise it becomes the earlier of the two due dates.
+        ' minimafecha is cleared here, so when both counts are 0 it stays empty. Otherwise it
+        ' becomes the earlier of the two due dates.
+        minimafecha = ""
         If cuentapagare > 0 Then
             minimafecha = vencimientopagare
         End If
@@ -361,7 +362,7 @@ Partial Public Class Tintometriconofake
             rbCotizacion1Venta.DataBindings.Add(New Binding("Tag", ds, "Table.Cotizacion1Venta"))
             rbCotizacion1Venta.Checked = True
             TxtMoneda8.Text = rbCotizacion1Venta.Tag
-            Me.TxtMoneda8.TextoSQL(TxtMoneda1.Text)
+            Me.TxtMoneda8.TextoSQL(TxtMoneda8.Text)
 
         Catch
 
@@ -388,7 +389,7 @@ Partial Public Class Tintometriconofake
             rbCotizacion1Venta.DataBindings.Add(New Binding("Tag", ds, "Table.Cotizacion1Venta"))
             rbCotizacion1Venta.Checked = True
             TxtMoneda8.Text = rbCotizacion1Venta.Tag
-            Me.TxtMoneda8.TextoSQL(TxtMoneda1.Text)
+            Me.TxtMoneda8.TextoSQL(TxtMoneda8.Text)
         Catch
         Finally
             If TxtMoneda8.Text.Length = 0 Then
