@@ -136,9 +136,7 @@ Partial Public Class Tintometriconofake
 
                     If electronico = "1" Then
 
-                        If RadioButton2.Checked = True Then
-                            Call EnviarVentaElectronica(codventatinto)
-                        End If
+                        Call EnviarVentaElectronica(codventatinto)
                     End If
                 Else
                     Mensaje("El registro no se ha guardado")
@@ -386,7 +384,7 @@ Partial Public Class Tintometriconofake
             Case Keys.Up
                 TextBox17.Focus()
             Case Keys.Down
-                If TxtMoneda1.Text = "" And TxtMoneda5.Text = "" Then
+                If TxtMoneda1.Text = "" Or TxtMoneda5.Text = "" Then
                     TxtMoneda2.Text = ""
                 Else
                     TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
