@@ -121,6 +121,9 @@ Partial Public Class Tintometriconofake
                     Else
                         TextBox4.Focus()
                     End If
+                    _frm3.Dispose()
+                    _frm.Dispose()
+                    Exit Sub
                 Else
 
                     Label11.Text = sentFuncion.Descripcion_Tabla("LTRIM(RTRIM(APELLIDO)+' '+ RTRIM(NOMBRE))", "CLIENTES", "NUMCLIENTE", TextBox4.Text, EmpCodigo)
@@ -159,12 +162,16 @@ Partial Public Class Tintometriconofake
                         If phone = "" Or phone = "0" Or phone.Length < 6 Then
                             MsgBox("El cliente no tiene registrado celular", MsgBoxStyle.Information, "Solicite Teléfono o Celular")
                             CargarCliente()
+                            _frm.Dispose()
+                            Exit Sub
                         End If
 
                         If email1 = "" Then
                             If email2 = "" And email3 = "" Then
                                 MsgBox("El cliente no tiene CORREO", MsgBoxStyle.Information, "Solicite Correo Electroncio")
                                 CargarCliente()
+                                _frm.Dispose()
+                                Exit Sub
                             End If
                         End If
                     End If
@@ -208,7 +215,10 @@ Partial Public Class Tintometriconofake
             Else
                 Mensaje("Debe cargar un Cliente")
                 TextBox4.Focus()
+                _frm.Dispose()
+                Exit Sub
             End If
+            _frm.Dispose()
         End If
 
 
@@ -242,6 +252,7 @@ Partial Public Class Tintometriconofake
             Label56.Text = "EFECTIVO"
 
         End If
+        _frmMensaje.Dispose()
     End Sub
     Private Sub TextBox6_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox6.Validated
         Dim var_temp As String
@@ -326,7 +337,7 @@ Partial Public Class Tintometriconofake
             End If
             Limpiar_detalle()
             'Recupera la ultima fila
-            If ultimaLinea = 0 Then    'Solo se ejecuta una vez 
+            If detVentas.Rows.Count > 0 Then    'Solo si hay filas
                 ultimaLinea = detVentas.Rows.Count - 1
             End If
             Dim tocell As New DataGridCell(ultimaLinea, 0)    '// ir ultima fila columna 0
