@@ -21,7 +21,8 @@ Partial Public Class Tintometriconofake
                 End If
             Loop
 
-        Catch
+        Catch ex As Exception
+            Mensaje(ex.Message)
         Finally
             dr.Close()
         End Try
@@ -66,7 +67,7 @@ Partial Public Class Tintometriconofake
         If TextBox13.Text <> "" And cmdGrabar.Enabled = True Then
             Label28.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox13.Text, EmpCodigo)
             TextBox14.Text = sentVentas.recuperarTimbrado(SucCodigo, TextBox13.Tag, IpMaquina, EmpCodigo)
-            If TextBox14.Text = 0 Or TextBox14.Text = "" Then
+            If TextBox14.Text = "" OrElse TextBox14.Text = 0 Then
                 Mensaje("Este comprobante no tiene asignado un nro de Timbrado, por favor verifique")
                 TextBox13.Text = ""
                 TextBox13.Tag = 0
@@ -89,6 +90,7 @@ Partial Public Class Tintometriconofake
                 TextBox13.Tag = 0
                 TextBox13.Text = ""
                 TextBox13.Focus()
+                Exit Sub
             End If
             nomImpresora = ""
             Try
@@ -104,19 +106,25 @@ Partial Public Class Tintometriconofake
                             TextBox2.Text = numero
                         End If
                     Loop
-                Catch
+                Catch ex As Exception
+                    Mensaje(ex.Message)
+                    Exit Sub
                 Finally
                     dr.Close()
                 End Try
-            Catch
+            Catch ex As Exception
+                Mensaje(ex.Message)
+                Exit Sub
             End Try
             numSucursalPertenece = sentFuncion.Descripcion_Tabla("NUMSUCURSAL", "SUCURSAL", "CODSUCURSAL", SucCodigo, EmpCodigo)
-            TextBox2.Text = numSucursalPertenece & NroTimbrado & TextBox2.Text.PadLeft(7, "0")
+            If TextBox2.Text <> "" Or cmdGrabar.Text <> "&Grabar" Then
+                TextBox2.Text = numSucursalPertenece & NroTimbrado & TextBox2.Text.PadLeft(7, "0")
+            End If
             validez = funcion.Descripcion_Tabla("CONVERT(VARCHAR(10),VALIDEZ,103)", "DETPC",
                      " IP = " & IpMaquina & " AND CODSUCURSAL = " & SucCodigo & "  and CODCOMPROBANTE",
                      codcompro, EmpCodigo)
             If validez <> "0" Then
-                If CDate(Fecha1.Text.Trim) > CDate(validez) And validez <> "" Then
+                If validez <> "" AndAlso CDate(Fecha1.Text.Trim) > CDate(validez) Then
                     MsgBox("La fecha del Numero de Timbrado de este comprobante ha pasado su fecha de validez, " & vbNewLine & " favor verificar el mismo", vbCritical, "ATENCIÓN")
                     TextBox2.Text = ""
                     TextBox13.Focus()
@@ -132,6 +140,7 @@ Partial Public Class Tintometriconofake
                 TextBox13.Text = ""
                 Label28.Text = ""
                 TextBox13.Focus()
+                Exit Sub
             End If
 
 
@@ -456,6 +465,7 @@ Partial Public Class Tintometriconofake
                     End If
 
                 End If
+                dr.Close()
             End If
         Else
             Mensaje("Favor ingresar un producto para la facturación")
