@@ -39,6 +39,9 @@ Partial Public Class Tintometriconofake
             End If
         Catch ex As Exception
             MsgBox("No se ha podido generar el informe")
+            mireportecomanda.Close()
+            mireportecomanda.Dispose()
+            Exit Sub
         End Try
         Try
             mireportecomanda.PrintOptions.PrinterName = Impresora
@@ -46,6 +49,9 @@ Partial Public Class Tintometriconofake
 
         Catch ex As Exception
             Mensaje("Error al imprimir comprobante")
+        Finally
+            mireportecomanda.Close()
+            mireportecomanda.Dispose()
         End Try
     End Sub
     Public Sub Impfactura(ByVal nomImpresora As String)
@@ -90,6 +96,9 @@ Partial Public Class Tintometriconofake
 
         Catch ex As Exception
             MsgBox("Error al imprimir comprobante error : " & ex.ToString)
+        Finally
+            mireportecomanda.Close()
+            mireportecomanda.Dispose()
         End Try
     End Sub
 
@@ -321,6 +330,8 @@ Partial Public Class Tintometriconofake
                 Mensaje("El comprobante aun no esta con un estadO APROBADO, intente enviarlo una vez que este aprobado")
             End If
         Catch ex As Exception
+            Button1.Enabled = True
+            Mensaje("No se ha podido enviar el correo: " & ex.Message)
         End Try
     End Sub
 
@@ -433,7 +444,7 @@ Partial Public Class Tintometriconofake
             Mensaje(sentFuncion.validacion_codigo_tabla_dependiente(Me.cmdGrabar, TextBox28, Label56, "CODFORCOBRO", "TIPOFORMACOBRO", "DESFORCOBRO", "CAJA = 1 And NUMFORCOBRO", EmpCodigo))
 
             If TextBox28.Text = "CHE" Then
-                iMaCh = sentFuncion.Validar_Tabla("MANEJACHEQUE", "CLIENTES", "CODCLIENTE", TextBox2.Tag, EmpCodigo, "")
+                iMaCh = sentFuncion.Validar_Tabla("MANEJACHEQUE", "CLIENTES", "CODCLIENTE", TextBox4.Tag, EmpCodigo, "")
                 If iMaCh <> 1 Then
                     Mensaje("EL CLIENTE NO OPERA CON CHEQUES VERIFIQUE!!!")
                     TextBox28.Text = ""
@@ -443,7 +454,7 @@ Partial Public Class Tintometriconofake
                     Exit Sub
                 End If
             ElseIf TextBox28.Text = "DIFER" Then
-                iMaCh = sentFuncion.Validar_Tabla("MANEJACHEQUE", "CLIENTES", "CODCLIENTE", TextBox2.Tag, EmpCodigo, "")
+                iMaCh = sentFuncion.Validar_Tabla("MANEJACHEQUE", "CLIENTES", "CODCLIENTE", TextBox4.Tag, EmpCodigo, "")
                 If iMaCh <> 1 Then
                     Mensaje("EL CLIENTE NO OPERA CON CHEQUES VERIFIQUE!!!")
                     TextBox28.Text = ""
@@ -453,7 +464,7 @@ Partial Public Class Tintometriconofake
                     Exit Sub
                 End If
             ElseIf TextBox28.Text = "ECHE" Then
-                iMaCh = sentFuncion.Validar_Tabla("MANEJACHEQUE", "CLIENTES", "CODCLIENTE", TextBox2.Tag, EmpCodigo, "")
+                iMaCh = sentFuncion.Validar_Tabla("MANEJACHEQUE", "CLIENTES", "CODCLIENTE", TextBox4.Tag, EmpCodigo, "")
                 If iMaCh <> 1 Then
                     Mensaje("EL CLIENTE NO OPERA CON CHEQUES VERIFIQUE!!!")
                     TextBox28.Text = ""
@@ -463,7 +474,7 @@ Partial Public Class Tintometriconofake
                     Exit Sub
                 End If
             End If
-            bloqueado = sentFuncion.Validar_Tabla("ISNULL(BLOQUEADO,0)", "CLIENTES", "CODCLIENTE", TextBox2.Tag, EmpCodigo, "")
+            bloqueado = sentFuncion.Validar_Tabla("ISNULL(BLOQUEADO,0)", "CLIENTES", "CODCLIENTE", TextBox4.Tag, EmpCodigo, "")
             If bloqueado = 1 Then
 
 
