@@ -185,12 +185,13 @@ Partial Public Class Tintometriconofake
 
                     rptTalonDocumento.PrintOptions.PrinterName = impresora
                     rptTalonDocumento.PrintToPrinter(1, False, 0, 0)
-                    rptTalonDocumento.Dispose()
 
                 Catch ex As Exception
                     ' A failed print only shows a message, and the loop goes on. Failing every
                     ' time shows the message three times.
                     MsgBox("No se ha podido Imprimir los informes")
+                Finally
+                    rptTalonDocumento.Dispose()
                 End Try
             End If
 
