@@ -277,6 +277,7 @@ Partial Public Class TipoArticulo
     Private Sub AsignarDataBindsBuscar(ByVal parametro_busqueda As Long)
         Me.TextBox1.DataBindings.Clear()
         Me.TextBox2.DataBindings.Clear()
+        Me.TextBox1.Tag = parametro_busqueda
         ' The old set is dropped only after both bindings are cleared, so no text box stays bound
         ' to it.
         DsMover.Dispose()
@@ -332,6 +333,7 @@ Partial Public Class TipoArticulo
                 Mensaje("Registro no fue Eliminado")
             End If
         End If
+        msg.Dispose()
     End Sub
 
     Private Sub Grabar()
@@ -346,14 +348,17 @@ Partial Public Class TipoArticulo
         ' The caption decides insert versus update. estado is checked only for the update.
         If Me.cmdGrabar.Text = "&Grabar" Then
             Grabados = sentTipoArticulo.Insertar(TextBox1.Text, TextBox2.Text, UsuCodigo, EmpCodigo)
-            Mensaje("Registro guardado correctamente")
+            If Grabados <> 0 Then
+                Mensaje("Registro guardado correctamente")
+            Else : Mensaje("Registro no fue guardado")
+            End If
         End If
         If Me.cmdGrabar.Text = "&Grabar Mod." And estado = 2 Then
             If sentTipoArticulo.Modificar(Val(Me.TextBox1.Tag), TextBox1.Text, TextBox2.Text, UsuCodigo, EmpCodigo) Then
                 Mensaje("Registro Modificado")
-                Me.cmdGrabar.Text = "&Grabar"
             Else : Mensaje("Registro no se ha modificado")
             End If
+            Me.cmdGrabar.Text = "&Grabar"
         End If
         ' Whatever the outcome, the form returns to browse mode with a forced reload.
         Me.Limpiar()
