@@ -55,9 +55,11 @@ Partial Public Class TipoHabitacion
                     ' A key of Name & "Color1" or "Color2" holds a color name, which is read with
                     ' Color.FromName.
                     Me.TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Color1 = nodo.Attributes.GetNamedItem("value").Value.ToString
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = Name.ToString & "Color2" Then
                     Me.BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Color2 = nodo.Attributes.GetNamedItem("value").Value.ToString
                 End If
             End If
         Next
