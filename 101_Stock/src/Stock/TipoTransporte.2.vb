@@ -368,6 +368,11 @@ Public Class TipoTransporte
         Else
             'Nuevo registro
             If cmdgrabar.Text = "&Grabar" Then
+                If sentFuncion.Validar_Tabla("CODTRANSPORTE", "TIPOTRANSPORTE", "NUMTRANSPORTE", TextBox2.Text, EmpCodigo) <> 0 Then
+                    Mensaje("Codigo ya existe")
+                    TextBox2.Focus()
+                    Exit Sub
+                End If
                 Dim bin As Integer = sentTipoTransporte.Insertar(1, UsuCodigo, EmpCodigo, TextBox2.Text, TextBox3.Text)
                 Mensaje("Registro guardado correctamente")
             End If
