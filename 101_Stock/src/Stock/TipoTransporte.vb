@@ -282,6 +282,7 @@ Partial Public Class TipoTransporte
         If Me.cmdGrabar.Text = "&Grabar Mod." Then
             Me.cmdGrabar.Text = "&Grabar"
         End If
+        TextBox2.ReadOnly = False
         Limpiar()
         Me.cmdNuevo.Focus()
         HabilitarBotones()
@@ -292,8 +293,8 @@ Partial Public Class TipoTransporte
     Sub Modificar()
 
         Try
-            ' The code cannot change while editing; Grabar sets it back to editable only after a
-            ' successful save.
+            ' The code cannot change while editing; a successful save or cancelar sets it back to
+            ' editable.
             TextBox2.ReadOnly = True
             DeshabilitarBotones()
             Me.cmdGrabar.Text = "&Grabar Mod."
@@ -443,10 +444,10 @@ Partial Public Class TipoTransporte
                     End If
                 End If
                 If xName.Attributes.GetNamedItem("key").Value = "TipoTransporteColor1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(xName.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(xName.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If xName.Attributes.GetNamedItem("key").Value = "TipoTransporteColor2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(xName.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(xName.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
