@@ -40,10 +40,12 @@ Partial Public Class TipoVehiculo
                     End If
                 End If
                 If elem.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
+                    Color1 = elem.Attributes.GetNamedItem("value").Value.ToString
                     TopLeftColor.Color = Color.FromName(elem.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
                 If elem.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
+                    Color2 = elem.Attributes.GetNamedItem("value").Value.ToString
                     BottomRightColor.Color = Color.FromName(elem.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
@@ -284,10 +286,11 @@ Partial Public Class TipoVehiculo
         cmdNuevo.Focus()
         CargarDatos = True
 
-        ' Cancelling a modification only restores the insert caption and keeps the shown record.
+        ' Cancelling a modification restores the insert caption and reloads the shown record.
         ' Cancelling an insert clears the fields and reloads the list.
         If cmdGrabar.Text = "&Grabar Mod." Then
             cmdGrabar.Text = "&Grabar"
+            AsignarDataBindsBuscar(Val(TextBox1.Tag))
         Else
 
             Limpiar()
@@ -312,6 +315,7 @@ Partial Public Class TipoVehiculo
                 End If
 
             End If
+            dialogo.Dispose()
         End If
         cmdNuevo.Focus()
     End Sub
