@@ -591,6 +591,7 @@ Partial Public Class TotalVentaComprobantes
             dt = funcion.Moneda_Cotizacion(EmpCodigo, CLng(TextBox19.Tag), Me.Fecha2.FechaCadena).Tables("Table")
             TxtMoneda1.TextoSQL(dt.Rows(0).Item("COTIZACION1VENTA"))
         Catch ex As Exception
+            TxtMoneda1.Text = ""
         Finally
             If TxtMoneda1.Text = "" OrElse CDbl(TxtMoneda1.Text) = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & Me.Fecha2.FechaCadena & " , por favor ingrese una")
