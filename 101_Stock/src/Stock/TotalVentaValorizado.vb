@@ -619,6 +619,7 @@ Partial Public Class TotalVentaValorizado
     Private Sub MonedaCotizacion()
         Try
             Dim Tabla As New DataTable
+            Me.TxtMoneda1.Text = ""
             ' The quote is read for the end date (Fecha2), using the currency key held in
             ' TextBox19.Tag, so Tag must be set before this runs.
             Tabla = funcion.Moneda_Cotizacion(EmpCodigo, _
@@ -627,7 +628,7 @@ Partial Public Class TotalVentaValorizado
             Me.TxtMoneda1.TextoSQL(Tabla.Rows(0)!COTIZACION1VENTA)
         Catch ex As Exception
         Finally
-            If Me.TxtMoneda1.Text = 0 Or Me.TxtMoneda1.Text = "" Then
+            If Me.TxtMoneda1.Text = "" OrElse Me.TxtMoneda1.Text = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " + Me.Fecha2.FechaCadena + " , por favor ingrese una")
             End If
         End Try
