@@ -12,7 +12,7 @@ Partial Public Class Transacciones
         ' bindings. LinkLabel1 and the detail lines are then left as they were.
         If Val(Me.TextBox8.Text) = 0 Then Exit Sub
 
-        Me.TextBox1.DataBindings.Add(New Binding("Text", Me.dtDescripcion, "NUMCENTRODESTINO"))
+        Me.TextBox1.DataBindings.Add(New Binding("Text", Me.dtDescripcion, "NUMCENTROORIGEN"))
         Me.TextBox1.DataBindings.Add(New Binding("Tag", Me.dtDescripcion, "CODCENTROORIGEN"))
         Me.Label2.DataBindings.Add(New Binding("Text", Me.dtDescripcion, "DESCENTROORIGEN"))
         Me.TextBox2.DataBindings.Add(New Binding("Text", Me.dtDescripcion, "NUMCENTRODESTINO"))
