@@ -200,6 +200,7 @@ Partial Public Class Transferencia
             Label6.DataBindings.Add(New Binding("Text", dsMovertransferencia, "Table.DESSUCURSALDES"))
 
             TxtMoneda1.DataBindings.Add(New Binding("Text", dsMovertransferencia, "Table.COTIZACION1"))
+            TxtMoneda2.DataBindings.Add(New Binding("Text", dsMovertransferencia, "Table.COTIZACION2"))
             TextBox12.DataBindings.Add(New Binding("Text", dsMovertransferencia, "Table.mottraslado"))
             TextBox13.DataBindings.Add(New Binding("Text", dsMovertransferencia, "Table.fechaexpedicion"))
             TextBox14.DataBindings.Add(New Binding("Tag", dsMovertransferencia, "Table.codciudad"))
