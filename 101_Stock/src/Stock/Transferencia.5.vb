@@ -354,8 +354,8 @@ Partial Public Class Transferencia
             codmoneda = TextBox6.Tag
             DecimalMoneda()
             MonedaCotizacion()
-        Catch
-
+        Catch exMoneda As Exception
+            Mensaje("Error al cargar la moneda predeterminada: " & exMoneda.Message)
         Finally
             If TextBox6.Text = "" Then
                 Mensaje("No existe una moneda predeterminada, por favor ingrese una")
