@@ -263,7 +263,7 @@ Partial Public Class Transferencia
     Private Sub TextBox3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox3.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox3.Focus()
+                TextBox2.Focus()
             Case Keys.Down
                 TextBox4.Focus()
         End Select
@@ -534,6 +534,7 @@ Partial Public Class Transferencia
             ' An empty printer name stops the print with a message.
             If Principal.nomImpresora = "" Then
                 Mensaje("No ha seleccionado una impresora")
+                ventanaMensaje.Dispose()
                 Exit Sub
             End If
             PrintReport(Principal.nomImpresora)
