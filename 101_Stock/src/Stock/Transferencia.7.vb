@@ -54,6 +54,7 @@ Partial Public Class Transferencia
 
         obj.PrintOptions.PrinterName = printerName
         obj.PrintToPrinter(1, False, 0, 0)
+        obj.Dispose()
     End Sub
     Public Function Impcomprobante() As DataSet
         Dim sentFuncion As New Funcion.Sistema
@@ -172,7 +173,7 @@ Partial Public Class Transferencia
         Else
             If sentFuncion.Descripcion_Tabla("ELECTRONICO", "TIPOCOMPROBANTE", "REMISION = 1 AND CODCOMPROBANTE", TextBox3.Tag, Principal.EmpCodigo) = 1 Then
                 obj.Dispose()
-                ImpRemElectronico(TextBox1.Text, Principal.nomImpresora)
+                ImpRemElectronico(Val(TextBox1.Text), Principal.nomImpresora)
                 Exit Sub
             Else
                 obj.Load(strReporte)
@@ -187,6 +188,7 @@ Partial Public Class Transferencia
         End If
         obj.PrintOptions.PrinterName = Principal.nomImpresora
         obj.PrintToPrinter(1, False, 0, 0)
+        obj.Dispose()
 
         dettransferencia.DefaultView.Sort = "Lin"
 
@@ -231,6 +233,7 @@ Partial Public Class Transferencia
         rptImpresora.SetDataSource(sentinformes.ImpEntregaMercaderiaElectronicoCorto(sPath, Principal.EmpCodigo, codRemision))
         rptImpresora.PrintOptions.PrinterName = nomImpresora
         rptImpresora.PrintToPrinter(1, False, 0, 0)
+        rptImpresora.Dispose()
 
     End Sub
     Private Sub TextBox8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox8.TextChanged
@@ -362,7 +365,7 @@ Partial Public Class Transferencia
             DireccionChofer = sentFuncion.Descripcion_Tabla("RTRIM(DIRECCION)", "CHOFERES", "CODCHOFER", codChofer, Principal.EmpCodigo)
 
             Chapa = sentFuncion.Descripcion_Tabla("RTRIM(CHAPANRO)", "VEHICULOS", "CODVEHICULO", TextBox11.Tag, Principal.EmpCodigo)
-            RucEmpresa = sentFuncion.Descripcion_Tabla("RTRIM(RUCCONTRIBUYENTE)", "EMPRESA", "CODEMPRESA", 1, Principal.EmpCodigo)
+            RucEmpresa = sentFuncion.Descripcion_Tabla("RTRIM(RUCCONTRIBUYENTE)", "EMPRESA", "CODEMPRESA", Principal.EmpCodigo, Principal.EmpCodigo)
             Rua = sentFuncion.Descripcion_Tabla("RTRIM(RUA)", "VEHICULOS", "CODVEHICULO", TextBox11.Tag, Principal.EmpCodigo)
             Dim marca As String = sentFuncion.Descripcion_Tabla("RTRIM(MARCA)", "VEHICULOS", "CODVEHICULO", TextBox11.Tag, Principal.EmpCodigo)
 
