@@ -181,8 +181,9 @@ Partial Public Class Transferencia
                 Dim hilo As New Threading.Tasks.Task(Sub() DE.ProcesarDocumentoElectronicoSincrono(codigo, False))
                 hilo.Start()
             End If
-
+            Return True
         End If
+        Return False
     End Function
 
     Private Sub TextBox13_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox13.TextChanged
