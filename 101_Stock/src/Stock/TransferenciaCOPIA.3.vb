@@ -391,12 +391,12 @@ Partial Class TransferenciaCOPIA
                 End If
 
                 If miXMl.Attributes.GetNamedItem("key").Value = "TransferenciaColor1" Then
-                    ' Color.FromName only resolves known colour names, which matches what
-                    ' ColorChanged stores for named colours.
-                    TopLeftColor.Color = Color.FromName(miXMl.Attributes.GetNamedItem("value").Value.ToString)
+                    ' Known colour names resolve by name. The hex ARGB text that ColorChanged
+                    ' stores for a custom colour is read back as ARGB.
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(miXMl.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If miXMl.Attributes.GetNamedItem("key").Value = "TransferenciaColor2" Then
-                    BottomRightColor.Color = Color.FromName(miXMl.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(miXMl.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
@@ -584,7 +584,7 @@ Partial Class TransferenciaCOPIA
         If cmdGrabar.Text = "&GrabarMod." Then
             CantidadTransferida = TxtMoneda3.Text
         End If
-        TxtMoneda4.Text = CDec(dettransferencia.Rows(Linea - 1)("UltimoCosto"))
+        TxtMoneda4.Text = CDec(dettransferencia.Rows(Linea - 1)("Costo"))
         TxtMoneda4.TextoSQL(TxtMoneda4.Text)
         TxtMoneda6.Text = dettransferencia.Rows(Linea - 1)("Total")
         MakeTotales()
