@@ -211,7 +211,7 @@ Partial Public Class TransferenciaCOPIA
         ' Reset before the prompt so a denied or cancelled authorisation never keeps the previous
         ' user.
         usuarioTransferencia = 0
-        Dim P As New AccesoAutorizado
+        Using P As New AccesoAutorizado
         P.ShowDialog()
         If P.Tag = True Then
             '**************ACCESSO AUTORIZADO************
@@ -273,6 +273,7 @@ Partial Public Class TransferenciaCOPIA
             MsgBox("Acceso Denegado... Usted no puede grabar este comprobante!!!", MsgBoxStyle.Critical, "Control de Acceso")
             Exit Sub
         End If
+        End Using
     End Sub
     Private Sub Cancelar()
         dettransferencia.Clear()
