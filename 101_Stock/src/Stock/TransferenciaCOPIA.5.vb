@@ -99,12 +99,12 @@ Partial Public Class TransferenciaCOPIA
                 lblRemision.Visible = True
                 lblDatoComprobanteDE.Visible = True
 
-                ' If the electronic status lookup fails, the label keeps whatever text it had
-                ' before, and the transfer still loads.
+                ' If the electronic status lookup fails, the label shows no status, and the
+                ' transfer still loads.
                 Try
                     lblDatoComprobanteDE.Text = "Estado Comprobante Electronico: " & FacturacionElectronica.Configuracion.dSource.GetEstadoComprobante(Val(sentFuncion.ExecuteScalar("SELECT RTRIM(ISNULL(MAX(codremision),'')) FROM REMISION WHERE CODTRANSFERENCIA =" & CLng(Val(TextBox1.Text)))), NotaRemisionDE.getDatosTabla(False))
                 Catch
-
+                    lblDatoComprobanteDE.Text = "Estado Comprobante Electronico: "
                 End Try
 
                 btnEliminarRemision.Visible = True
@@ -277,12 +277,15 @@ Partial Public Class TransferenciaCOPIA
             ' is "1".
             lblDatoComprobanteDE.Visible = (sentFuncion.Descripcion_Tabla("ELECTRONICO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", TextBox3.Tag, Principal.EmpCodigo, True) = "1")
             Try
-                lblDatoComprobanteDE.Text = "Estado Comprobante Electronico: " & FacturacionElectronica.Configuracion.dSource.GetEstadoComprobante(Val(TextBox1.Text), NotaRemisionDE.getDatosTabla(False))
+                lblDatoComprobanteDE.Text = "Estado Comprobante Electronico: " & FacturacionElectronica.Configuracion.dSource.GetEstadoComprobante(Val(sentFuncion.ExecuteScalar("SELECT RTRIM(ISNULL(MAX(codremision),'')) FROM REMISION WHERE CODTRANSFERENCIA =" & CLng(Val(TextBox1.Text)))), NotaRemisionDE.getDatosTabla(False))
             Catch
-
+                lblDatoComprobanteDE.Text = "Estado Comprobante Electronico: "
             End Try
+            btnEliminarRemision.Visible = True
         Else
             lblRemision.Visible = False
+            lblDatoComprobanteDE.Visible = False
+            btnEliminarRemision.Visible = False
             If dsMovertransferencia.Tables(0).Rows(0).Item("FECHASERVER") <> dsMovertransferencia.Tables(0).Rows(0).Item("FECHAtransferencia") Then
                 btnRemision.Visible = False
             End If
@@ -291,7 +294,7 @@ Partial Public Class TransferenciaCOPIA
         If TextBox8.Tag <> 0 Then
             Dim CODVentaOrden As Long = Descripcion_Tabla("CODVENTA", "ORDENTRANSFERENCIA", "CODORDENTRANSFER", TextBox8.Tag, Principal.EmpCodigo, True)
             Dim CODCliente As Long = Descripcion_Tabla("CODCLIENTE", "VENTAS", "CODVENTA", CODVentaOrden, Principal.EmpCodigo, True)
-            Label14.Text = Descripcion_Tabla("RTRIM((APELLIDO)+', '+ RTRIM(NOMBRE))", "CLIENTES", "CODCLIENTE", CODCliente, Principal.EmpCodigo, True)
+            Label14.Text = Descripcion_Tabla("(RTRIM(APELLIDO)+', '+ RTRIM(NOMBRE))", "CLIENTES", "CODCLIENTE", CODCliente, Principal.EmpCodigo, True)
         Else
             TextBox8.Text = ""
             Label14.Text = ""
