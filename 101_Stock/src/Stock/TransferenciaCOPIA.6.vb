@@ -339,14 +339,15 @@ Partial Public Class TransferenciaCOPIA
                         nomImpresora = dr("impresora")
                     Loop
                 Catch ex As Exception
+                    Mensaje("No se pudo leer el ultimo numero del comprobante: " & ex.Message)
                 Finally
-                    ' Read errors are swallowed, but the reader is always closed. The outer Try
-                    ' also swallows a failure in Ultimo, which leaves TextBox4 and nomImpresora
+                    ' Read errors are reported, but the reader is always closed. The outer Try
+                    ' also reports a failure in Ultimo, which leaves TextBox4 and nomImpresora
                     ' unchanged.
                     dr.Close()
                 End Try
             Catch ex As Exception
-
+                Mensaje("No se pudo obtener el ultimo numero del comprobante: " & ex.Message)
             End Try
         End If
     End Sub
