@@ -9,6 +9,9 @@ Partial Public Class TransferenciaCOPIA
     Inherits System.Windows.Forms.Form
 
     Private Sub TextBox9_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox9.Validated
+        If TextBox9.Text.Length = 0 Then Exit Sub
+        TextBox9.Text = Funcion.Cadenas.Reemplazar(TextBox9.Text.ToString, "-", "/")
+        TextBox9.Text = Funcion.Cadenas.AllTrim(TextBox9.Text.ToString)
         If TextBox8.Text <> "" Then
             Dim codigoOrden As String = sentFuncion.Descripcion_Tabla("CODPRODUCTO", "PRODUCTOS", " CODPRODUCTO IN (SELECT CODPRODUCTO FROM ORDENTRANSFERDETALLE WHERE CODORDENTRANSFER = " & TextBox8.Tag & ") AND CODIGOBARRA", TextBox9.Text, EmpCodigo, True)
             If CDbl(codigoOrden) = 0 Then
@@ -18,9 +21,6 @@ Partial Public Class TransferenciaCOPIA
                 Exit Sub
             End If
         End If
-        If TextBox9.Text.Length = 0 Then Exit Sub
-        TextBox9.Text = Funcion.Cadenas.Reemplazar(TextBox9.Text.ToString, "-", "/")
-        TextBox9.Text = Funcion.Cadenas.AllTrim(TextBox9.Text.ToString)
         Dim prod As Long = sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo, True)
         If prod = 0 Then
             Mensaje("El codigo de producto no existe")
@@ -357,7 +357,7 @@ Partial Public Class TransferenciaCOPIA
                 Catch ex As Exception
                 End Try
             End If
-            If nomImpresora = "" Then Mensaje("No ha seleccionado una impresora") : Exit Sub
+            If nomImpresora = "" Then Mensaje("No ha seleccionado una impresora") : mensajeForm.Dispose() : Exit Sub
             PrintReport(nomImpresora)
         End If
         mensajeForm.Dispose()
@@ -374,6 +374,8 @@ Partial Public Class TransferenciaCOPIA
         report.SetDataSource(Impcomprobante)
         report.PrintOptions.PrinterName = printerName
         report.PrintToPrinter(1, False, 0, 0)
+        report.Close()
+        report.Dispose()
     End Sub
     Public Function Impcomprobante() As DataSet
         Dim app As String
