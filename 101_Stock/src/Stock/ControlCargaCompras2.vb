@@ -312,13 +312,12 @@ Partial Public Class ControlCargaCompras2
 
         End If
 
-        ' FlatRadioButton1 means any payment mode. With option 2 a null MODALIDADPAGO counts as 0,
-        ' and with option 3 it counts as 1, so null rows appear under whichever option is chosen.
+        ' FlatRadioButton1 means any payment mode. A null MODALIDADPAGO counts as 0 (cash).
         If FlatRadioButton1.Checked = False Then
             If FlatRadioButton2.Checked = True Then
                 condiciones = condiciones & " AND ISNULL(C.MODALIDADPAGO, 0) = 0"
             ElseIf FlatRadioButton3.Checked = True Then
-                condiciones = condiciones & " AND ISNULL(C.MODALIDADPAGO, 1) = 1"
+                condiciones = condiciones & " AND ISNULL(C.MODALIDADPAGO, 0) = 1"
             End If
         End If
 

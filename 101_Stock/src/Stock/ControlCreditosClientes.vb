@@ -229,13 +229,12 @@ Partial Public Class ControlCreditosClientes
             If Fecha1.FechaCadena() <> "" And Fecha2.FechaCadena() = "" Then condiciones = condiciones + " AND CAST(CONVERT(VARCHAR(10), C.FECGRA, 103) AS DATETIME) >= CAST('" + Fecha1.FechaCadena() + "' AS DATETIME ) "
             If Fecha1.FechaCadena() = "" And Fecha2.FechaCadena() <> "" Then condiciones = condiciones + " AND CAST(CONVERT(VARCHAR(10), C.FECGRA, 103) AS DATETIME) <= CAST('" + Fecha2.FechaCadena() + "' AS DATETIME ) "
         End If
-        ' FlatRadioButton1 means no payment mode filter. A NULL MODALIDADPAGO counts as 0 for
-        ' option 2 and as 1 for option 3, so rows with no mode show up under both options.
+        ' FlatRadioButton1 means no payment mode filter. A NULL MODALIDADPAGO counts as 0.
         If Not FlatRadioButton1.Checked Then
             If FlatRadioButton2.Checked Then
                 condiciones += " AND ISNULL(C.MODALIDADPAGO, 0) = 0"
             ElseIf FlatRadioButton3.Checked Then
-                condiciones += " AND ISNULL(C.MODALIDADPAGO, 1) = 1"
+                condiciones += " AND ISNULL(C.MODALIDADPAGO, 0) = 1"
             End If
         End If
     End Sub

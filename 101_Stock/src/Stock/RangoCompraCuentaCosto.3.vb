@@ -115,13 +115,12 @@ Partial Public Class RangoCompraCuentaCosto
             cond = cond & "AND P.CODIGOBARRA <= '" & TextBox6.Text.Replace("'", "''") & "' "
         End If
 
-        ' FlatRadioButton1 means no payment-mode filter. Because of ISNULL, a row with a NULL
-        ' MODALIDADPAGO matches both option 2 (treated as 0) and option 3 (treated as 1).
+        ' FlatRadioButton1 means no payment-mode filter. A NULL MODALIDADPAGO counts as 0 (cash).
         If Not FlatRadioButton1.Checked Then
             If FlatRadioButton2.Checked Then
                 cond = cond + " AND ISNULL(C.MODALIDADPAGO, 0) = 0"
             ElseIf FlatRadioButton3.Checked Then
-                cond = cond + " AND ISNULL(C.MODALIDADPAGO, 1) = 1"
+                cond = cond + " AND ISNULL(C.MODALIDADPAGO, 0) = 1"
             End If
         End If
 
