@@ -415,6 +415,7 @@ Partial Public Class RangoPedidosporArticulo
 
     Private Sub cmdLimpiar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLimpiar.Click
         Call Limpiar()
+        Call texto()
     End Sub
 
     Private Sub cmdMostrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMostrar.Click
@@ -875,7 +876,7 @@ Partial Public Class RangoPedidosporArticulo
 
 
     Private Sub TextBox13_Validated1(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox13.Validated
-        If TextBox2.Text.Length <> 0 Then
+        If TextBox13.Text.Length <> 0 Then
             Try
                 TextBox13.Text = CDate(TextBox13.Text)
                 If TextBox2.Text.Trim.Length <> 0 Then
