@@ -202,7 +202,7 @@ Partial Public Class RangoPedidosporClienteArticulo
         TextBox11.Text = ""
         TextBox12.Text = ""
         TxtMoneda1.Text = ""
-        TextBox13.Text = ""
+        TextBox13.Text = funFecha()
         Label3.Text = ""
         Label4.Text = ""
         Label5.Text = ""
@@ -412,6 +412,7 @@ Partial Public Class RangoPedidosporClienteArticulo
 
     Private Sub cmdLimpiar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdLimpiar.Click
         Me.Limpiar()
+        Me.texto()
     End Sub
 
     ''' <summary>
@@ -522,8 +523,8 @@ Partial Public Class RangoPedidosporClienteArticulo
 
     ''' <summary>
     ''' Accepts only digits, "/", Backspace, Enter and "*". A slash is appended before the key when
-    ''' the text is 2 or 5 characters long, so typing 0,5,0,3 gives "05/03". Backspace and "/" are exempt so
-    ''' deleting or typing the slash does not add another. "*" fills in today's date.
+    ''' the text is 2 or 5 characters long, so typing 0,5,0,3 gives "05/03".
+    ''' Backspace, a typed slash or Enter adds no slash. "*" fills in today's date.
     ''' </summary>
     Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox2.KeyPress
         Dim keySep As [String]
@@ -534,7 +535,7 @@ Partial Public Class RangoPedidosporClienteArticulo
         Else
             ' The slash goes in before the typed character is inserted, because KeyPress runs
             ' ahead of the edit.
-            If keyAscii <> 8 And keyAscii <> 47 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
+            If keyAscii <> 8 And keyAscii <> 47 And keyAscii <> 13 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
                 TextBox2.AppendText("/")
             End If
             If keyAscii = 13 Then
@@ -559,7 +560,7 @@ Partial Public Class RangoPedidosporClienteArticulo
         If InStr(keySep, Chr(keyAscii)) = 0 Then
             keyAscii = 0
         Else
-            If keyAscii <> 8 And keyAscii <> 47 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
+            If keyAscii <> 8 And keyAscii <> 47 And keyAscii <> 13 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
                 TextBox13.AppendText("/")
             End If
             If keyAscii = 13 Then
