@@ -41,7 +41,7 @@ Partial Public Class RangoResumenPorSucursal
         End Try
     End Sub
     ''' <summary>
-    ''' Color.Name is stored so Configuraciones can read the colour back with Color.FromName.
+    ''' Color.Name is stored so Configuraciones can read the colour back with AColor.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
@@ -83,11 +83,11 @@ Partial Public Class RangoResumenPorSucursal
                 End If
 
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoResumenPorSucursalColor1" Then
-                    Me.TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString())
                 End If
 
                 If nodo.Attributes.GetNamedItem("key").Value = "RangoResumenPorSucursalColor2" Then
-                    Me.BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString())
                 End If
             End If
 
