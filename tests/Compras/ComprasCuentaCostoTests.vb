@@ -61,6 +61,19 @@ Public Class ComprasCuentaCostoTests
         pantalla.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub UnaCompraSinModalidadDePagoNoSaleEntreLasDeCredito()
+        Dim pantalla As New Stock.RangoCompraCuentaCosto
+        pantalla.FlatRadioButton3.Checked = True
+        pantalla.ArmarCondicion()
+        Dim condiciones = CStr(GetType(Stock.RangoCompraCuentaCosto).GetField("condiciones", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(pantalla))
+        Dim informe As New SentInformes.Informes With {.empCodigo = 1, .empDescripcion = "EMPRESA"}
+        Dim filas = informe.infResumenComprasMensualCosto("", "", "", "", "", "", "", "", "", "", 1, "1", "GUARANI", "1", 0, " AND CC.NUMCENTRO = 'C269' " & condiciones, "", "", 0, 1,
+                                                          "", "", "", "", "", "").Tables(0)
+        Assert.Equal(0, filas.Rows.Count)
+        pantalla.Dispose()
+    End Sub
+
     Private Shared Function Fila(ByVal resultado As DataRow) As String
         Return resultado("NUMCUENTA").ToString & "|" & resultado("PERIODO").ToString & "|" & CDec(resultado("CANTIDAD")).ToString("0") & "|" & CDec(resultado("IMPORTE")).ToString("0.##")
     End Function
