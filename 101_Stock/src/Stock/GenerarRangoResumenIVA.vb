@@ -21,7 +21,7 @@ Partial Public Class GenerarRangoResumenIVA
     ''' </summary>
     Dim condiciones As String = ""
     ''' <summary>
-    ''' Decimal places for amounts in the chosen currency, set by DecimalMoneda. It stays 0 until a
+    ''' Decimal places for amounts in the chosen currency, set by DecimalMoneda on Load and when a
     ''' currency field is validated.
     ''' </summary>
     Dim canDecimales As Integer
@@ -289,6 +289,7 @@ Partial Public Class GenerarRangoResumenIVA
         Call Texto()
         Configuraciones()
         Call MonedaPredeterminada()
+        DecimalMoneda()
         TextBox2.Focus()
     End Sub
     ''' <summary>

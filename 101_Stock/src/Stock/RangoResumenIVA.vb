@@ -320,6 +320,7 @@ Partial Public Class RangoResumenIVA
         Texto()
         Configuraciones()
         MonedaPredeterminada()
+        DecimalMoneda()
         txtNumSucursalDesde.Focus()
     End Sub
 
