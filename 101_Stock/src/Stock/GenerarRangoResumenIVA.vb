@@ -702,9 +702,9 @@ Partial Public Class GenerarRangoResumenIVA
                 TextBox12.Focus()
             Else
                 Label21.Text = funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "NUMMONEDA", TextBox12.Text, EmpCodigo)
-                ' MonedaCotizacion always reads TextBox7.Tag, so the rate refreshed here is for
-                ' the report currency, not for this range bound.
-                MonedaCotizacion()
+                ' MonedaCotizacion always reads TextBox7.Tag, so the rate of the report currency
+                ' is loaded here only when no rate has been entered.
+                If TxtMoneda1.Text.Trim.Length = 0 Then MonedaCotizacion()
             End If
         Else
             Label21.Text = ""
@@ -719,7 +719,7 @@ Partial Public Class GenerarRangoResumenIVA
                 TextBox13.Focus()
             Else
                 Label23.Text = funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "NUMMONEDA", TextBox13.Text, EmpCodigo)
-                MonedaCotizacion()
+                If TxtMoneda1.Text.Trim.Length = 0 Then MonedaCotizacion()
             End If
         Else
             Label23.Text = ""

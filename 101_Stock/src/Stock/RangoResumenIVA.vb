@@ -782,7 +782,7 @@ Partial Public Class RangoResumenIVA
                 textbox12.Focus()
             Else
                 Label21.Text = funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "NUMMONEDA", textbox12.Text, EmpCodigo)
-                MonedaCotizacion()
+                If TxtMoneda1.Text.Trim.Length = 0 Then MonedaCotizacion()
             End If
         Else
             Label21.Text = ""
@@ -798,7 +798,7 @@ Partial Public Class RangoResumenIVA
                 textbox13.Focus()
             Else
                 Label23.Text = funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "NUMMONEDA", textbox13.Text, EmpCodigo)
-                MonedaCotizacion()
+                If TxtMoneda1.Text.Trim.Length = 0 Then MonedaCotizacion()
             End If
         Else
             Label23.Text = ""
