@@ -250,7 +250,7 @@ Partial Public Class GenerarRangoResumenIVA
         Catch ex As Exception
         Finally
             If TxtMoneda1.Text.Length = 0 Then
-                Mensaje("No existe una cotización cargada para la fecha " & TextBox4.Text & " , por favor ingrese una")
+                Mensaje("No existe una cotización cargada para la fecha " & Now.ToShortDateString & " , por favor ingrese una")
             End If
         End Try
     End Sub
