@@ -31,4 +31,16 @@ Public Class ResumenVentasTests
         Assert.Equal(New Decimal() {3, 3, 300}, {CDec(filas(0)("Campo7")), CDec(filas(0)("Campo8")), CDec(filas(0)("Campo9"))})
     End Sub
 
+    ''' <summary>Resumen de Ventas por Proveedor/Laboratorio: the voucher types run from the Desde box (TextBox11) to the Hasta box (TextBox10).</summary>
+    <Fact>
+    Public Sub ElRangoDeComprobantesVaDelDesdeAlHasta()
+        Using pantalla As New Stock.RangoResumenVentaProvLab
+            pantalla.TextBox11.Text = "FC1"
+            pantalla.TextBox10.Text = "FC9"
+            pantalla.ArmarCondicion()
+            Dim condiciones = CStr(GetType(Stock.RangoResumenVentaProvLab).GetField("condiciones", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(pantalla))
+            Assert.Contains("TC.NUMTIPOCOMPRO >= 'FC1' AND TC.NUMTIPOCOMPRO <= 'FC9'", condiciones)
+        End Using
+    End Sub
+
 End Class
