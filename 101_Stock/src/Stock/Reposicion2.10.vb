@@ -86,13 +86,11 @@ Partial Public Class Reposicion2
                             If detReposicion.Rows(dimension - 1).Item("CODIGO") = TextBox6.Text And detReposicion.Rows(dimension - 1).Item("VENCIMIENTO") = Fecha3.Text And detReposicion.Rows(dimension - 1).Item("LOTE") = TextBox36.Text Then
                                 EstadoDetalle = 2
                                 ' The quantity becomes the existing row's quantity plus the new
-                                ' one, so 5 on the grid and 3 sold gives 8. Val reads only '.' as
-                                ' a decimal point and stops at the first character it cannot
-                                ' parse.
-                                Cantidad = Val(detReposicion.Rows(dimension - 1).Item("CANTIDAD")) + Val(TxtMoneda3.Text)
+                                ' one, so 5 on the grid and 3 sold gives 8.
+                                Cantidad = CDec(detReposicion.Rows(dimension - 1).Item("CANTIDAD")) + CDec(TxtMoneda3.Text)
                                 TxtMoneda3.Text = Cantidad
-                                TxtMoneda7.Text = Val(detReposicion.Rows(dimension - 1).Item("VENTADIA")) + Val(TxtMoneda7.Text)
-                                TxtMoneda10.Text = Val(detReposicion.Rows(dimension - 1).Item("TRANSFERENCIAS")) + Val(TxtMoneda10.Text)
+                                TxtMoneda7.Text = CDec(detReposicion.Rows(dimension - 1).Item("VENTADIA")) + CDec(TxtMoneda7.Text)
+                                TxtMoneda10.Text = CDec(detReposicion.Rows(dimension - 1).Item("TRANSFERENCIAS")) + CDec(TxtMoneda10.Text)
                                 Try
                                     Linea = dimension
                                 Catch ex As Exception
@@ -102,10 +100,10 @@ Partial Public Class Reposicion2
                         Else
                             If detReposicion.Rows(dimension - 1).Item("CODIGO") = TextBox6.Text Then
                                 EstadoDetalle = 2
-                                Cantidad = Val(detReposicion.Rows(dimension - 1).Item("CANTIDAD")) + Val(TxtMoneda3.Text)
+                                Cantidad = CDec(detReposicion.Rows(dimension - 1).Item("CANTIDAD")) + CDec(TxtMoneda3.Text)
                                 TxtMoneda3.Text = Cantidad
-                                TxtMoneda7.Text = Val(detReposicion.Rows(dimension - 1).Item("VENTADIA")) + Val(TxtMoneda7.Text)
-                                TxtMoneda10.Text = Val(detReposicion.Rows(dimension - 1).Item("TRANSFERENCIAS")) + Val(TxtMoneda10.Text)
+                                TxtMoneda7.Text = CDec(detReposicion.Rows(dimension - 1).Item("VENTADIA")) + CDec(TxtMoneda7.Text)
+                                TxtMoneda10.Text = CDec(detReposicion.Rows(dimension - 1).Item("TRANSFERENCIAS")) + CDec(TxtMoneda10.Text)
                                 Try
                                     Linea = dimension
                                 Catch ex As Exception
