@@ -224,6 +224,7 @@ Partial Public Class Reposicion2
                     TextBox36.ReadOnly = True
                 Else
                     Fecha3.ReadOnly = False
+                    TextBox36.ReadOnly = False
                 End If
                 dtDatos = JalvoTec.ProductoDatos(Val(TextBox6.Tag))
                 TextBox7.Text = dtDatos.Rows(0).Item("DESPRODUCTO")
