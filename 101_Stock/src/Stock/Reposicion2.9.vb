@@ -83,7 +83,7 @@ Partial Public Class Reposicion2
                 dgc = New DataGridCell(fila - 1, 0)
                 dgDetalle.CurrentCell = dgc
                 dgDetalle.Select(fila - 1)
-                dgc2 = New DataGridCell(LineaModificada, 0)
+                dgc2 = New DataGridCell(LineaModificada - 1, 0)
                 dgDetalle.CurrentCell = dgc2
             End If
         Else
