@@ -127,6 +127,10 @@ Partial Public Class Reposicion
     Private Sub _Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Fecha1.Validated
         Mensaje(Fecha1.Mensaje, WinPopup1)
         If MsgBox("¿Desea agregar todas las ventas del dia?", MsgBoxStyle.OkCancel, "Reposicion") = MsgBoxResult.Ok Then
+            If Val(TextBox2.Tag & "") = 0 Then
+                Mensaje("Ingrese Sucursal Destino", WinPopup1)
+                Exit Sub
+            End If
             If CDbl(funcion.ExecuteScalar("SELECT ISNULL(CODREPOSICION,0) AS CODREPOSICION FROM REPOSICION WHERE FECHAREPOSICION = '" & Fecha1.FechaCadena & "' AND SUCURSALDESTINO = " & TextBox2.Tag & "")) > 0 Then
                 MsgBox("Ya se grabó una Reposición con la fecha de hoy!")
                 Exit Sub
