@@ -358,17 +358,23 @@ Partial Public Class Reposicion
             Dim dsestados As New DataSet
             Dim nroLinea As Integer
             Dim ac As String
-            Try
-                ' Walks from the last row down so a removal does not shift rows still to be
-                ' checked.
-                For nroLinea = detReposicion.Rows.Count - 1 To 0 Step -1
+            Dim fallo As Boolean = False
+            ' Walks from the last row down so a removal does not shift rows still to be
+            ' checked.
+            For nroLinea = detReposicion.Rows.Count - 1 To 0 Step -1
+                Try
+                    If IsDBNull(detReposicion.Rows(nroLinea).Item(13)) Then Continue For
                     ac = detReposicion.Rows(nroLinea).Item(13)
                     If detReposicion.Rows(nroLinea).Item(13) = True Then
                         detReposicion.Rows(nroLinea).Delete()
                     End If
-                Next
-            Catch e As Exception
-            End Try
+                Catch e As Exception
+                    fallo = True
+                End Try
+            Next
+            If fallo Then
+                Mensaje("No se pudieron eliminar todos los detalles seleccionados", WinPopup1)
+            End If
             For nroLinea = 0 To detReposicion.Rows.Count - 1
                 detReposicion.Rows(nroLinea).Item("Lin") = nroLinea + 1
             Next
