@@ -64,7 +64,7 @@ Partial Public Class frmReparto
                     ' The sale row is removed only when its last detail is gone. The Venta numbers
                     ' are then rebuilt from 1.
                     If Not dialogres Then
-                        For i = 0 To dtVentas.Rows.Count
+                        For i = 0 To dtVentas.Rows.Count - 1
                             If vta = dtVentas.Rows(i).Item("NumVenta") And TipoComprobante = dtVentas.Rows(i).Item("TipoComprobante") Then
                                 dtVentas.Rows(i).Delete()
                                 Exit For
