@@ -463,6 +463,7 @@ Partial Public Class frmReparto
         If TextBox8.Text = "" Then
             Mensaje("Debe cargar un tipo de comprobante")
             TextBox8.Focus()
+            Exit Sub
         End If
         If TextBox8.Tag = 0 Then
             'MENSAJE CUANDO EL CODIGO NO ES VALIDO O ES CERO
@@ -471,6 +472,7 @@ Partial Public Class frmReparto
             'ENFOCAMOS EL OBJETO
             TextBox8.Text = ""
             TextBox8.Focus()
+            Exit Sub
         End If
         tipocomrpo = TextBox8.Tag
 
