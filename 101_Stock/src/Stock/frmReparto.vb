@@ -499,6 +499,7 @@ Partial Public Class frmReparto
             CODCOMPROBANTE = sentFuncion.Descripcion_Tabla("CODCOMPROBANTE", "VENTAS", "CODVENTA", TextBox7.Tag, Principal.EmpCodigo)
             TIPOCOMPROBANTE = sentFuncion.Descripcion_Tabla("NUMTIPOCOMPRO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", CODCOMPROBANTE, Principal.EmpCodigo)
             Reader = sentReparto.DsDetalles(TextBox7.Tag)
+            Try
             Do While Reader.Read()
                 empre += 1
                 falta = True
@@ -553,7 +554,9 @@ Partial Public Class frmReparto
                 TextBox8.Focus()
 
             End If
-            Reader.Close()
+            Finally
+                Reader.Close()
+            End Try
             MakeStyleVenta()
             MakeStyleDetalle()
             MostrarDataGrid()
