@@ -285,7 +285,7 @@ Partial Public Class frmReparto
         ' Nothing is checked or updated until both sales and detail tables hold rows, since
         ' Linea_2 indexes dtDetalle.
         If dtVentas.Rows.Count >= 1 And dtDetalle.Rows.Count >= 1 Then
-            ' An empty box counts as 0, so Faltante becomes the whole previous Cantidad.
+            ' An empty box counts as 0, so Faltante becomes the whole amount still owed.
             If TxtMoneda1.Text = "" Then
                 TxtMoneda1.Text = 0
             Else
@@ -311,10 +311,9 @@ Partial Public Class frmReparto
                 TxtMoneda1.Text = ""
                 Exit Sub
             End If
-            ' Faltante is measured against the Cantidad stored before this edit, which is then
-            ' overwritten, so a second validation compares against the value just typed. With
-            ' Cantidad 6 and 4 typed, Faltante becomes 2; typing 4 again then gives 0.
-            faltante = dtDetalle.Rows(Linea_2 - 1).Item("Cantidad") - TxtMoneda1.Text
+            ' Faltante is what is still owed less the quantity typed, owed as capped above: sold 10,
+            ' delivered 4 and 4 typed gives 2, also when the line is edited again.
+            faltante = dtDetalle.Rows(Linea_2 - 1).Item("vendidas") - If(Me.cmdGrabar.Text = "&Grabar Mod.", 0, dtDetalle.Rows(Linea_2 - 1).Item("Entregadas")) - TxtMoneda1.Text
             dtDetalle.Rows(Linea_2 - 1).Item("Cantidad") = TxtMoneda1.Text
             dtDetalle.Rows(Linea_2 - 1).Item("Faltante") = faltante
             Dim FilaD As Integer = dtDetalle.Rows.Count
