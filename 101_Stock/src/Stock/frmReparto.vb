@@ -591,7 +591,7 @@ Partial Public Class frmReparto
             ln2 = dtDetalle.Rows.Count
             ln = 1
             While ln <= ln2
-                If TextBox7.Text = dtDetalle.Rows(ln - 1).Item("NumVenta") Then
+                If TextBox7.Text = DgDetalle.Item(ln - 1, 2) Then
                     DgDetalle.Select(ln - 1)
                 End If
                 ln = ln + 1
