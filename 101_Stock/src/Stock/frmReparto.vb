@@ -156,7 +156,7 @@ Partial Public Class frmReparto
                 cnn.Close()
             End Try
         Finally
-
+            cnn.Close()
         End Try
     End Function
     Private Sub maketables()
