@@ -516,10 +516,11 @@ Partial Class ResumenMovimientosClientes
         Try
             Dim mi_DataTable As New DataTable
             mi_DataTable = funcion.Moneda_Cotizacion(EmpCodigo, TextBox19.Tag, Fecha2.FechaCadena).Tables("Table")
-            ' If no row comes back, Rows(0) throws, the Catch drops it and the Finally shows the
-            ' warning.
+            ' If no row comes back, Rows(0) throws, the Catch clears the box and the Finally shows
+            ' the warning.
             TxtMoneda1.TextoSQL(mi_DataTable.Rows(0)("COTIZACION1VENTA"))
         Catch ex As Exception
+            TxtMoneda1.Text = ""
         Finally
             If TxtMoneda1.Text = "" OrElse TxtMoneda1.Text = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & Fecha2.FechaCadena & " , por favor ingrese una")
