@@ -491,7 +491,7 @@ Partial Public Class StockEnFalta
                 ' The returned table must carry CODIGO and NUMCODIGO columns, which
                 ' InsertarEnFalta reads in its default mode.
                 dt = Buscar_Tabla_Modificable("PRODUCTOS P LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN MARCA M ON M.CODMARCA = P.CODMARCA",
-                                          "RTRIM(DESPRODUCTO) +' '+ DESMARCA",
+                                          "RTRIM(DESPRODUCTO) +' '+ ISNULL(DESMARCA, '')",
                                           "RTRIM(CODPRODUCTO)",
                                           "RTRIM(CODIGOBARRA)",
                                           "Buscar Productos",
@@ -510,7 +510,7 @@ Partial Public Class StockEnFalta
             Else
                 Buscar_Tabla("PRODUCTOS P LEFT JOIN LINEA L ON L.CODLINEA = P.CODLINEA LEFT JOIN MARCA M ON M.CODMARCA = P.CODMARCA" & vbCrLf &
                              "                LEFT JOIN CATEGORIAPRODUCTO CP ON CP.CODCATEGORIA = P.CODCATEGORIA LEFT JOIN RUBRO R ON R.CODRUBRO = P.CODRUBRO",
-                        "RTRIM(DESPRODUCTO) +' '+ DESMARCA",
+                        "RTRIM(DESPRODUCTO) +' '+ ISNULL(DESMARCA, '')",
                                          "CODPRODUCTO",
                                           "CODIGOBARRA",
                                          "Buscar Productos",
