@@ -194,7 +194,7 @@ Partial Public Class StockValorizadoCopia
             TxtMoneda1.TextoSQL(dtDatos.Rows(0).Item("COTIZACION1VENTA"))
         Catch ex As Exception
         Finally
-            If TxtMoneda1.Text = 0 Or TxtMoneda1.Text = "" Then Mensaje("No existe una cotización cargada para la fecha " + Fecha2.FechaCadena + " , por favor ingrese una")
+            If TxtMoneda1.Text = "" OrElse TxtMoneda1.Text = 0 Then Mensaje("No existe una cotización cargada para la fecha " + Fecha2.FechaCadena + " , por favor ingrese una")
         End Try
     End Sub
     Private Sub DecimalMoneda()
