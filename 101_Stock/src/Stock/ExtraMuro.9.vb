@@ -19,7 +19,9 @@ Partial Public Class ExtraMuro
     Private Sub Fecha2_Validated(sender As Object, e As EventArgs) Handles Fecha2.Validated
         If IsDate(Fecha2.Text) = True Then
             TextBox15.Text = ""
-            TextBox15.Text = DateDiff(DateInterval.Year, Fecha2.FechaDate, Date.Today())
+            Dim edad As Long = DateDiff(DateInterval.Year, Fecha2.FechaDate, Date.Today())
+            If Fecha2.FechaDate.AddYears(CInt(edad)) > Date.Today Then edad -= 1
+            TextBox15.Text = edad
         Else
             Mensaje("Fecha no válida, Ingrese una Fecha válida", WinPopup1)
             TextBox15.Text = ""
