@@ -87,8 +87,8 @@ Partial Public Class Tintometriconofake
 
                 'calculo limite de credito 
 
-                Dim valor As Integer
-                valor = Convert.ToInt64(TxtMoneda25.Text.Replace(".", "").Replace(",", ""))
+                Dim valor As Decimal
+                valor = TxtMoneda25.ValorDecimal
 
                 total = New Decimal
                 Dim canvalor As Decimal
