@@ -390,14 +390,14 @@ Partial Public Class TintometricoJalralia
             Case Keys.Down
                 If TextBox4.ReadOnly = True Then
                     ' TxtMoneda2 is quantity times price. Example: 3 × 45000 = 135000. An empty
-                    ' field makes CDbl throw.
-                    TxtMoneda2.Text = CDbl(TxtMoneda1.Text) * CDbl(TxtMoneda5.Text)
+                    ' field leaves it as it is.
+                    If TxtMoneda1.Text <> "" AndAlso TxtMoneda5.Text <> "" Then TxtMoneda2.Text = CDbl(TxtMoneda1.Text) * CDbl(TxtMoneda5.Text)
 
                     TxtMoneda2.Focus()
                 Else
                     TextBox19.Focus()
 
-                    TxtMoneda2.Text = CDbl(TxtMoneda1.Text) * CDbl(TxtMoneda5.Text)
+                    If TxtMoneda1.Text <> "" AndAlso TxtMoneda5.Text <> "" Then TxtMoneda2.Text = CDbl(TxtMoneda1.Text) * CDbl(TxtMoneda5.Text)
                 End If
         End Select
 
@@ -574,11 +574,11 @@ Partial Public Class TintometricoJalralia
         Else
             If Tecla = 13 Then
                 If TextBox4.ReadOnly = True Then
-                    TxtMoneda2.Text = CDbl(TxtMoneda1.Text) * CDbl(TxtMoneda5.Text)
+                    If TxtMoneda1.Text <> "" AndAlso TxtMoneda5.Text <> "" Then TxtMoneda2.Text = CDbl(TxtMoneda1.Text) * CDbl(TxtMoneda5.Text)
 
                     TextBox19.Focus()
                 Else
-                    TxtMoneda2.Text = CDbl(TxtMoneda1.Text) * CDbl(TxtMoneda5.Text)
+                    If TxtMoneda1.Text <> "" AndAlso TxtMoneda5.Text <> "" Then TxtMoneda2.Text = CDbl(TxtMoneda1.Text) * CDbl(TxtMoneda5.Text)
 
                     TextBox19.Focus()
                 End If

@@ -361,11 +361,11 @@ Partial Public Class Tintometriconofake
                 TxtMoneda5.Focus()
             Case Keys.Down
                 If TextBox4.ReadOnly = True Then
-                    TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
+                    If TxtMoneda1.Text <> "" AndAlso TxtMoneda5.Text <> "" Then TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
                     TxtMoneda2.Focus()
                 Else
                     TextBox19.Focus()
-                    TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
+                    If TxtMoneda1.Text <> "" AndAlso TxtMoneda5.Text <> "" Then TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
                 End If
         End Select
     End Sub
@@ -545,10 +545,10 @@ Partial Public Class Tintometriconofake
 
         If KeyAscii = 13 Then
             If TextBox4.ReadOnly = True Then
-                TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
+                If TxtMoneda1.Text <> "" AndAlso TxtMoneda5.Text <> "" Then TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
                 TextBox19.Focus()
             Else
-                TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
+                If TxtMoneda1.Text <> "" AndAlso TxtMoneda5.Text <> "" Then TxtMoneda2.Text = TxtMoneda1.Text * TxtMoneda5.Text
                 TextBox19.Focus()
             End If
         End If
