@@ -213,8 +213,8 @@ Partial Public Class Tintometrico
             End If
             Limpiar_detalle()
 
-            ' A zero ultimaLinea means none is remembered, so the cursor goes to the newest row.
-            If ultimaLinea = 0 Then
+            ' The cursor goes to the newest row.
+            If detVentas.Rows.Count > 0 Then
                 ultimaLinea = detVentas.Rows.Count - 1
             End If
             Dim myCurrentCell As New DataGridCell(ultimaLinea, 0)

@@ -41,7 +41,7 @@ Partial Public Class TintometricoJalralia
 
             Limpiar_detalle()
 
-            If ultimaLinea = 0 Then
+            If detVentas.Rows.Count > 0 Then
                 ultimaLinea = detVentas.Rows.Count - 1
             End If
 
