@@ -224,6 +224,7 @@ Partial Public Class Tintometriconofake
 
         TxtMoneda32.Text = SaldoCtaCte
         TxtMoneda32.TextoSQL(TxtMoneda32.Text)
+        If cmdGrabar.Enabled = False Then Exit Sub
         _frmMensaje = New frmMensaje
         _frmMensaje.lblMensaje.Text = "Esta factura sera credito?"
         _frmMensaje.ShowDialog()
