@@ -847,7 +847,7 @@ Partial Public Class GenerarRangoResumenIVA
             If FlatRadioButton2.Checked = True Then
                 condiciones = condiciones + " AND ISNULL(V.MODALIDADPAGO, 0) = 0"
             ElseIf FlatRadioButton3.Checked = True Then
-                condiciones = condiciones + " AND ISNULL(V.MODALIDADPAGO, 1) = 1"
+                condiciones = condiciones + " AND ISNULL(V.MODALIDADPAGO, 0) = 1"
             End If
         End If
     End Sub

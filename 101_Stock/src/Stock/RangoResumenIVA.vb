@@ -926,7 +926,7 @@ Partial Public Class RangoResumenIVA
             If FlatRadioButton2.Checked Then 'Si es CONTADO 
                 condiciones &= " AND ISNULL(V.MODALIDADPAGO, 0) = 0"
             ElseIf FlatRadioButton3.Checked Then 'Si es CREDITO
-                condiciones &= " AND ISNULL(V.MODALIDADPAGO, 1) = 1"
+                condiciones &= " AND ISNULL(V.MODALIDADPAGO, 0) = 1"
             End If
         End If
 

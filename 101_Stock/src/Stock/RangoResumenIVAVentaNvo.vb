@@ -1631,7 +1631,7 @@ Partial Public Class RangoResumenIVAVentaNvo
             If FlatRadioButton2.Checked Then
                 condiciones += " AND ISNULL(V.MODALIDADPAGO, 0) = 0"
             ElseIf FlatRadioButton3.Checked Then
-                condiciones += " AND ISNULL(V.MODALIDADPAGO, 1) = 1"
+                condiciones += " AND ISNULL(V.MODALIDADPAGO, 0) = 1"
             End If
         End If
     End Sub

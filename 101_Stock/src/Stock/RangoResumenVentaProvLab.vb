@@ -903,11 +903,10 @@ Partial Public Class RangoResumenVentaProvLab
 
         If Me.FlatRadioButton1.Checked = False Then
             If Me.FlatRadioButton2.Checked = True Then
-                ' ISNULL makes a NULL MODALIDADPAGO match the cash filter here and also the credit
-                ' filter below. In SQL, 0 is cash and 1 is credit.
+                ' A NULL MODALIDADPAGO counts as cash (0). In SQL, 0 is cash and 1 is credit.
                 condiciones = condiciones & " AND ISNULL(V.MODALIDADPAGO, 0) = 0"
             ElseIf Me.FlatRadioButton3.Checked = True Then
-                condiciones = condiciones & " AND ISNULL(V.MODALIDADPAGO, 1) = 1"
+                condiciones = condiciones & " AND ISNULL(V.MODALIDADPAGO, 0) = 1"
             End If
         End If
 
