@@ -873,13 +873,13 @@ Partial Public Class RangoResumenCompraProvLab
         End If
 
         If Me.TextBox11.Text.Trim.Length <> 0 And Me.TextBox10.Text.Trim.Length <> 0 Then
-            condiciones &= " AND TC.NUMTIPOCOMPRO >= '" & EscaparComillas(Me.TextBox10.Text.Trim) & "' AND TC.NUMTIPOCOMPRO <= '" & EscaparComillas(Me.TextBox11.Text.Trim) & "' "
+            condiciones &= " AND TC.NUMTIPOCOMPRO >= '" & EscaparComillas(Me.TextBox11.Text.Trim) & "' AND TC.NUMTIPOCOMPRO <= '" & EscaparComillas(Me.TextBox10.Text.Trim) & "' "
         End If
-        If Me.TextBox10.Text.Trim.Length <> 0 And Me.TextBox11.Text.Trim.Length = 0 Then
-            condiciones &= " AND TC.NUMTIPOCOMPRO >= '" & EscaparComillas(Me.TextBox10.Text.Trim) & "' "
+        If Me.TextBox11.Text.Trim.Length <> 0 And Me.TextBox10.Text.Trim.Length = 0 Then
+            condiciones &= " AND TC.NUMTIPOCOMPRO >= '" & EscaparComillas(Me.TextBox11.Text.Trim) & "' "
         End If
-        If Me.TextBox10.Text.Trim.Length = 0 And Me.TextBox11.Text.Trim.Length <> 0 Then
-            condiciones &= " AND TC.NUMTIPOCOMPRO <= '" & EscaparComillas(Me.TextBox11.Text.Trim) & "' "
+        If Me.TextBox11.Text.Trim.Length = 0 And Me.TextBox10.Text.Trim.Length <> 0 Then
+            condiciones &= " AND TC.NUMTIPOCOMPRO <= '" & EscaparComillas(Me.TextBox10.Text.Trim) & "' "
         End If
 
         ' BETWEEN includes both dates. After limpiar, Fecha1 is empty and Fecha2 is today, so by
