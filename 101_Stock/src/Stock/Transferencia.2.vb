@@ -575,8 +575,8 @@ Partial Public Class Transferencia
         Dim Cantidad As Decimal = CType(dettransferencia.Rows(Linea - 1).Item("Cantidad"), Decimal)
         TxtMoneda3.Text = Cantidad
         TxtMoneda3.TextoSQL(TxtMoneda3.Text)
-        Dim UltimoCosto As Decimal = CType(dettransferencia.Rows(Linea - 1).Item("UltimoCosto"), Decimal)
-        TxtMoneda4.Text = UltimoCosto
+        Dim Costo As Decimal = CType(dettransferencia.Rows(Linea - 1).Item("Costo"), Decimal)
+        TxtMoneda4.Text = Costo
         TxtMoneda4.TextoSQL(TxtMoneda4.Text)
         Dim Precio As Decimal = CType(dettransferencia.Rows(Linea - 1).Item("precio"), Decimal)
         TxtMoneda5.Text = Precio

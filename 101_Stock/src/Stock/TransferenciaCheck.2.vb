@@ -485,8 +485,7 @@ Partial Public Class TransferenciaCheck
         If cmdGrabar.Text = "&GrabarMod." Then
             CantidadTransferida = CType(TxtMoneda3, TextBox).Text
         End If
-        ' The cost box is loaded from the UltimoCosto column, not from the Costo column.
-        Dim f_costo As Decimal = dettransferencia.Rows(Linea - 1)("UltimoCosto")
+        Dim f_costo As Decimal = dettransferencia.Rows(Linea - 1)("Costo")
         CType(TxtMoneda4, TextBox).Text = f_costo
         TxtMoneda4.TextoSQL(CType(TxtMoneda4, TextBox).Text)
         CType(TxtMoneda6, TextBox).Text = dettransferencia.Rows(Linea - 1)("Total")
