@@ -335,6 +335,11 @@ Partial Public Class TipoTransporte
         ' Chooses insert or update from the button caption (see class comment).
         If Me.cmdGrabar.Text = "&Grabar" Then
 
+            If sentFuncion.Validar_Tabla("CODTRANSPORTE", "TIPOTRANSPORTE", "NUMTRANSPORTE", TextBox2.Text.Trim, Principal.EmpCodigo) <> 0 Then
+                Mensaje("Código Existe..!!!")
+                TextBox2.Focus()
+                Exit Sub
+            End If
             If sentTipoTransp.Insertar(Principal.UsuCodigo, Principal.EmpCodigo, TextBox2.Text, TextBox3.Text) = True Then
                 Mensaje("Registro guardado correctamente")
             Else
