@@ -471,25 +471,25 @@ Partial Public Class TransferenciaCheck
     Private Sub TextBox9_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox9.Validated
 
 
-        If TextBox8.Text <> "" Then
-
-            Dim Existe As String
-            Existe = Descripcion_Tabla("CODPRODUCTO", "PRODUCTOS", _
-                " CODPRODUCTO IN " & _
-                "(SELECT CODPRODUCTO FROM ORDENTRANSFERDETALLE WHERE " & _
-                "CODORDENTRANSFER = " & TextBox8.Tag & ")" & _
-                " AND CODIGOBARRA", TextBox9.Text, EmpCodigo, True)
-            If Existe = 0 Then
-                Mensaje("El producto no figura en la orden...")
-                TextBox9.Text = ""
-                TextBox10.Text = ""
-                Exit Sub
-            End If
-
-        End If
         If TextBox9.Text.Length <> 0 Then
             TextBox9.Text = Reemplazar(TextBox9.Text.ToString, "-", "/")
             TextBox9.Text = AllTrim(TextBox9.Text.ToString)
+            If TextBox8.Text <> "" Then
+
+                Dim Existe As String
+                Existe = Descripcion_Tabla("CODPRODUCTO", "PRODUCTOS", _
+                    " CODPRODUCTO IN " & _
+                    "(SELECT CODPRODUCTO FROM ORDENTRANSFERDETALLE WHERE " & _
+                    "CODORDENTRANSFER = " & TextBox8.Tag & ")" & _
+                    " AND CODIGOBARRA", TextBox9.Text, EmpCodigo, True)
+                If Existe = 0 Then
+                    Mensaje("El producto no figura en la orden...")
+                    TextBox9.Text = ""
+                    TextBox10.Text = ""
+                    Exit Sub
+                End If
+
+            End If
 
             Dim cod As Long
             cod = Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo, True)
