@@ -332,6 +332,30 @@ Public Class TablasTests
     End Sub
 
     ''' <summary>
+    ''' Tipo de Transporte: after a modification is cancelled the code box takes a new code again, and a code in
+    ''' use is not saved a second time.
+    ''' </summary>
+    <Fact>
+    Public Sub TipoDeTransporte_TrasCancelarAceptaElCodigo_YNoRepiteUnCodigoUsado()
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim f = Sesion.Pulsar("TipoDeTransporteToolStripMenuItem")
+            Dim codigo = Control(Of TextBox)(f, "TextBox2")
+            Control(Of Button)(f, "cmdModificar").PerformClick()
+            Control(Of Button)(f, "cmdCancelar").PerformClick()
+            For Each descripcion In {"PRIMERO", "SEGUNDO"}
+                Control(Of Button)(f, "cmdNuevo").PerformClick()
+                Assert.False(codigo.ReadOnly)
+                codigo.Text = "T9"
+                Control(Of TextBox)(f, "TextBox3").Text = descripcion
+                Control(Of Button)(f, "cmdGrabar").PerformClick()
+            Next
+            Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM TIPOTRANSPORTE WHERE NUMTRANSPORTE = 'T9'")))
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' The line screens keep one line per bank for a customer, Quitar deletes the line picked and
     ''' Eliminar all the customer's lines.
     ''' </summary>
