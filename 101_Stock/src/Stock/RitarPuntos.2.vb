@@ -276,9 +276,9 @@ Partial Public Class RitarPuntos
             Exit Sub
         End If
 
-        ' Val turns non-numeric or empty text into 0, so an empty total passes; with 150 points
+        ' An empty box counts as 0, so an empty total passes; with 150 points
         ' and a total of 200 the save is blocked.
-        If Val(puntosacumulados) < Val(TxtMoneda12.Text) Then
+        If Val(puntosacumulados) < TxtMoneda12.ValorDecimal Then
             Mensaje("La cantidad a retirar supera la cantidad de puntos", WinPopup1)
             TextBox9.Focus()
             Exit Sub

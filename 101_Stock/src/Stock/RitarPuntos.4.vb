@@ -72,7 +72,7 @@ Partial Public Class RitarPuntos
         multiplicar = cantidadProducto * Puntaje
         TxtMoneda6.TextoSQL(Math.Round(multiplicar, Candecimales))
 
-        If Val(TxtMoneda6.Text) > saldopuntos Then
+        If TxtMoneda6.ValorDecimal > saldopuntos Then
             Mensaje("La cantidad de puntos a canjear supera a los puntos acumulados", WinPopup1)
             TxtMoneda3.Text = ""
             TxtMoneda19.Text = ""
