@@ -394,9 +394,9 @@ Partial Public Class TransferenciaCOPIA
     Private Sub TextBox40_Validated(sender As Object, e As System.EventArgs) Handles TextBox40.Validated
         If cmdGrabar.Enabled = True Then
 
-            ' Val stops at the first comma, so "0,5" reads as 0 and is rejected, and "12,5" reads
-            ' as 12.
-            If Val(TextBox40.Text.Trim) <= 0 Then
+            ' The comma is read as the decimal point, so "0,5" reads as 0.5 and "12,5" reads as
+            ' 12.5.
+            If Val(TextBox40.Text.Trim.Replace(",", ".")) <= 0 Then
                 Mensaje("Debe ingresar el km a recorrer")
                 TextBox40.Focus()
             Else
@@ -515,7 +515,7 @@ Partial Public Class TransferenciaCOPIA
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles Button2.Click
         ' If a remision row exists for this transfer, the latest CODCOMPROBANTE stored there is
         ' reprinted. Otherwise the comprobante in TextBox3.Tag is used.
-        If CDbl(sentFuncion.ExecuteScalar("Select isnull(max(codremision),0) from remision where codtransferencia = " & CLng(Val(TextBox1.Text)))) > 0 Then Reimprimir(CLng(TextBox1.Text), sentFuncion.ExecuteScalar("Select max(CODCOMPROBANTE) from remision where codtransferencia = " & CLng(Val(TextBox1.Text)))) Else Reimprimir(CLng(TextBox1.Text), CLng(TextBox3.Tag))
+        If CDbl(sentFuncion.ExecuteScalar("Select isnull(max(codremision),0) from remision where codtransferencia = " & CLng(Val(TextBox1.Text)))) > 0 Then Reimprimir(CLng(Val(TextBox1.Text)), sentFuncion.ExecuteScalar("Select max(CODCOMPROBANTE) from remision where codtransferencia = " & CLng(Val(TextBox1.Text)))) Else Reimprimir(CLng(Val(TextBox1.Text)), CLng(TextBox3.Tag))
         ' Si ya esta impresa la remision electronica
     End Sub
 
@@ -578,10 +578,15 @@ Partial Public Class TransferenciaCOPIA
         End Try
         ' The report schema file is expected in that folder.
         ruta &= "\DsBalance.xsd"
-        rpt.SetDataSource(informes.ImpTranfereciaTipoRemision(ruta, Principal.EmpCodigo, Principal.EmpDescripcion, Val(TextBox4.Text), TextBox3.Text, CLng(Val(TextBox3.Tag)), TextBox5.Text, CLng(Val(TextBox1.Text))))
-        rpt.PrintOptions.PrinterName = nomImpresora
-        ' One copy, not collated. Start and end page 0 print every page.
-        rpt.PrintToPrinter(1, False, 0, 0)
+        Try
+            rpt.SetDataSource(informes.ImpTranfereciaTipoRemision(ruta, Principal.EmpCodigo, Principal.EmpDescripcion, Val(TextBox4.Text), TextBox3.Text, CLng(Val(TextBox3.Tag)), TextBox5.Text, CLng(Val(TextBox1.Text))))
+            rpt.PrintOptions.PrinterName = nomImpresora
+            ' One copy, not collated. Start and end page 0 print every page.
+            rpt.PrintToPrinter(1, False, 0, 0)
+        Finally
+            rpt.Close()
+            rpt.Dispose()
+        End Try
     End Sub
 
     Private Sub TextBox12_Validated(sender As Object, e As EventArgs) Handles TextBox12.Validated
