@@ -108,7 +108,7 @@ Partial Public Class TransferenciaCOPIA
 
         ' Backspace (8) is excluded so deleting text never adds a separator.
         If codigoCaracter <> 8 Then
-            If (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+            If (TextBox12.Text.Length = 2 Or TextBox12.Text.Length = 5) Then
                 TextBox12.AppendText("/")
             End If
         End If
