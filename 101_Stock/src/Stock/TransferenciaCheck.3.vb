@@ -205,6 +205,7 @@ Partial Public Class TransferenciaCheck
             ' for this company and system.
             If sentFuncion.Entrar_OpciondeMenu(acceso.TextBox1.Tag, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
                 MsgBox("Acceso Denegado... Usted no puede grabar este comprobante!!!", MsgBoxStyle.Critical, "Control de Acceso")
+                acceso.Dispose()
                 ' Leaving here keeps the form and its detail lines intact so the save can be
                 ' retried.
                 Exit Sub
@@ -249,6 +250,7 @@ Partial Public Class TransferenciaCheck
         Else
             MsgBox("Acceso Denegado... Usted no puede grabar este comprobante!!!", MsgBoxStyle.Critical, "Control de Acceso")
         End If
+        acceso.Dispose()
     End Sub
     Private Sub Cancelar()
         dettransferencia.Clear()
@@ -259,6 +261,10 @@ Partial Public Class TransferenciaCheck
         TextBox2.Focus()
     End Sub
     Private Sub Eliminar()
+        If TextBox1.Text = "" Then
+            Mensaje("Seleccione una transferencia a eliminar")
+            Exit Sub
+        End If
         ' The same accounting-entry lock as in Modificar applies here.
         If sentFuncion.Maximo("CODTRANSFERENCIA", "MOVIASIENTOMOVI WHERE CODTRANSFERENCIA = " & CLng(Val(TextBox1.Text.Trim)) & " ") > 0 Then
             Mensaje("Este transferencia no se puede eliminar porque ya fue generado el asiento correspondiente")
