@@ -248,7 +248,7 @@ Partial Public Class TransferenciaCheck
             Dim codcliente As Long
             codventa = Descripcion_Tabla("CODVENTA", "ORDENTRANSFERENCIA", "CODORDENTRANSFER", TextBox8.Tag, EmpCodigo, True)
             codcliente = Descripcion_Tabla("CODCLIENTE", "VENTAS", "CODVENTA", codventa, EmpCodigo, True)
-            Label14.Text = Descripcion_Tabla("RTRIM((APELLIDO)+', '+ RTRIM(NOMBRE))", "CLIENTES", "CODCLIENTE", codcliente, EmpCodigo, True)
+            Label14.Text = Descripcion_Tabla("(RTRIM(APELLIDO)+', '+ RTRIM(NOMBRE))", "CLIENTES", "CODCLIENTE", codcliente, EmpCodigo, True)
         Else
             TextBox8.Text = ""
             Label14.Text = ""
