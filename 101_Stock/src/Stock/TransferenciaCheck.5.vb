@@ -556,11 +556,19 @@ Partial Public Class TransferenciaCheck
                     Mensaje("Este producto ya está INACTIVO...")
                     TextBox9.Text = ""
                     TextBox9.Focus()
+                    Exit Sub
                 End If
 
                 preciotransferencialista = TxtMoneda4.Text
                 codmoneda = TextBox6.Tag
                 CotizacionMonedaProducto()
+
+                If TextBox10.Tag <> TextBox6.Tag And (TxtMoneda1.Text.Length = 0 Or TxtMoneda15.Text.Length = 0) Then
+                    Mensaje("No existe una cotización cargada para la fecha " & TextBox5.Text & " , por favor ingrese una")
+                    TextBox9.Text = ""
+                    TextBox9.Focus()
+                    Exit Sub
+                End If
 
                 If TextBox10.Tag <> TextBox6.Tag Then
                     Dim coetmoneda As Decimal
