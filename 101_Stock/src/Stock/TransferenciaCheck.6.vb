@@ -395,6 +395,7 @@ Partial Public Class TransferenciaCheck
             If nomImpresora = "" Then
 
                 Mensaje("No ha seleccionado una impresora")
+                XF.Dispose()
                 Exit Sub
 
             End If
