@@ -54,6 +54,7 @@ Partial Public Class TransferenciaCheck
                     CantidadAndar = CantidadVerficados - ValCantidadVerificado
                     TxtMoneda3.Text = CantidadAndar
                 Else
+                    CantidadAndar = CantidadOrden
                     TxtMoneda3.Text = CantidadOrden
 
                 End If
@@ -249,10 +250,10 @@ Partial Public Class TransferenciaCheck
     Private Sub TextBox39_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox39.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                Me.TextBox40.Focus()
+                Me.TextBox32.Focus()
             Case Keys.Down
 
-                Me.TextBox32.Focus()
+                Me.TextBox40.Focus()
 
 
         End Select
@@ -341,7 +342,7 @@ Partial Public Class TransferenciaCheck
 
     Private Sub TextBox41_Validated(sender As Object, e As EventArgs) Handles TextBox41.Validated
         If cmdGrabar.Enabled = True Then
-            If TextBox41.Text = "" Then
+            If TextBox41.Text = "" OrElse Not IsNumeric(TextBox41.Text) Then
                 Exit Sub
             End If
             ' Whole numbers give a whole result and others give two decimals. For example, 110
@@ -487,6 +488,8 @@ Partial Public Class TransferenciaCheck
         myreport.PrintOptions.PrinterName = nomImpresora
         ' Prints one copy, not collated. Start and end page 0 means all pages.
         myreport.PrintToPrinter(1, False, 0, 0)
+        myreport.Close()
+        myreport.Dispose()
 
     End Sub
     Private Sub TextBox3_TextChanged(sender As Object, e As EventArgs) Handles TextBox3.TextChanged
@@ -518,6 +521,7 @@ Partial Public Class TransferenciaCheck
             If TextBox12.Text = "" Then
                 mensaje("La fecha del comprobante no puede quedar en blanco")
                 TextBox12.Focus()
+                Exit Sub
             End If
 
             If IsDate(TextBox12.Text) Then
@@ -528,6 +532,7 @@ Partial Public Class TransferenciaCheck
 
             Else
                 mensaje("La fecha introducida no es válida")
+                TextBox12.Focus()
 
 
             End If
