@@ -104,12 +104,18 @@ REINTENTAR:
                                 Dim textoQR As String = RucConsulta.Necesito(xmlFacturaFirmada)
 
                                 Dim pic As System.Drawing.Image = sentFuncion.GenerarQRVectorial(textoQR)
+                                Dim picOriginal As System.Drawing.Image = pic
 
                                 ' The QR is scaled to 150 by 150 pixels before it is handed to the
                                 ' ticket.
-                                pic = New System.Drawing.Bitmap(pic, 150, 150)
+                                pic = New System.Drawing.Bitmap(picOriginal, 150, 150)
+                                picOriginal.Dispose()
 
-                                informe.ImpTCElectronicoTransferencia(Val(TextBox8.Text), pic, EmpCodigo, NomImpresora, CDec(TxtMoneda34.Text), codSucursalPertenece, CodTicketBal)
+                                Try
+                                    informe.ImpTCElectronicoTransferencia(Val(TextBox8.Text), pic, EmpCodigo, NomImpresora, CDec(TxtMoneda34.Text), codSucursalPertenece, CodTicketBal)
+                                Finally
+                                    pic.Dispose()
+                                End Try
 
                             Next
 
