@@ -86,6 +86,7 @@ Partial Public Class TransferenciasDetalle
                             actualizarProduccionProducto = False 'actualiza producción (cuando el producto tiene formula pollo , por ejemplo un pollo por sacrificio cliente)
                             actualizarProduccionDevolucion = False
                             TextBox6.Focus()
+                            MakeTotales()
                             Exit Sub
                         End If
                         If funcion.Validar_Tabla("P.CODPRODUCCION", "PRODUCCIONPOLLO P INNER JOIN PRODUCCIONPOLLODETALLE PD ON PD.CODPRODUCCION = P.CODPRODUCCION", "P.FECHAFIN IS NOT NULL  AND CODSUCLOTE = " & TextBox10.Tag & " AND P.CODSUCURSAL", TextBox1.Tag, EmpCodigo) > 0 Then
@@ -139,6 +140,7 @@ Partial Public Class TransferenciasDetalle
                         actualizarProduccionProducto = False
                         actualizarProduccionDevolucion = False
                         TextBox6.Focus()
+                        MakeTotales()
                         Exit Sub
                     Else
                         MsgBox("Esta Transferencia actualizará un proceso de Producción", 64, "Transferencia")
