@@ -85,6 +85,7 @@ Partial Public Class TransferenciasDetalle
                             MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Transferencia")
                             ' Exit Sub comes before MakeDataSet, so the line is not added and the
                             ' entered values stay for correction.
+                            txtFocus.Text = "nolimpia"
                             TxtMoneda33.Focus() : Exit Sub
                         End If
                     End If
