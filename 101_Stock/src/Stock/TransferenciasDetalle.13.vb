@@ -292,7 +292,7 @@ Siguiente4:
                 ' The range is only checked when at least one limit is above zero. An exception
                 ' anywhere in this block skips the check, and the line is still added.
                 If pesominimo > 0 Or pesomaximo > 0 Then
-                    If pesouni >= pesominimo And pesouni <= pesomaximo Then
+                    If pesouni >= pesominimo And (pesomaximo = 0 Or pesouni <= pesomaximo) Then
                         'no hace na 
                     Else
                         MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Transferencia")
@@ -432,7 +432,7 @@ Siguiente4:
             pesomaximo = CDec(funcion.Descripcion_Tabla("''), (PESOMAXIMO", "PRODUCTOS", "CODPRODUCTO", Val(TextBox6.Tag), EmpCodigo))
             PesoNeto = CDec(TxtMoneda3.Text)
             If pesominimo > 0 Or pesomaximo > 0 Then
-                If PesoNeto >= pesominimo And PesoNeto <= pesomaximo Then
+                If PesoNeto >= pesominimo And (pesomaximo = 0 Or PesoNeto <= pesomaximo) Then
                     'no hace na 
                 Else
                     MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Transferencia")
