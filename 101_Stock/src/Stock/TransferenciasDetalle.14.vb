@@ -32,7 +32,7 @@ Partial Public Class TransferenciasDetalle
             End If
 
             'cantidad
-            Dim cantidad_pollo As Decimal = funcion.Descripcion_Tabla("''), (CANTIDAD", "PRODUCTOSUCURSAL", "CODPRODUCTO = " & CODPOLLO & " AND CANTIDAD > 0 AND CODSUCURSAL = " & TextBox1.Tag & " AND CODSUCLOTE = " & TextBox10.Tag & " ---", TextBox1.Tag, EmpCodigo)
+            Dim cantidad_pollo As Decimal = funcion.Descripcion_Tabla("''), (CANTIDAD", "PRODUCTOSUCURSAL", "CODPRODUCTO = " & CODPOLLO & " AND CANTIDAD > 0 AND CODSUCURSAL = " & TextBox1.Tag & If(TextBox10.Text.Trim <> "", " AND CODSUCLOTE = " & TextBox10.Tag, "") & " ---", TextBox1.Tag, EmpCodigo)
             TxtMoneda3.TextoSQL(cantidad_pollo)
             TxtMoneda8.TextoSQL(costo_pollo)
 
@@ -98,7 +98,7 @@ Partial Public Class TransferenciasDetalle
                                     If funcion.Validar_Tabla("P.CODPRODUCCION", "PRODUCCIONPOLLO P INNER JOIN PRODUCCIONPOLLODETALLE PD ON PD.CODPRODUCCION = P.CODPRODUCCION", "P.FECHAFIN IS NULL AND CODSUCLOTE = " & TextBox9.Tag & " AND P.CODSUCURSAL", TextBox2.Tag, EmpCodigo) > 0 Then
                                         MsgBox("Existe un proceso de Producción en curso", MsgBoxStyle.Information, "Iniciar Producción")
                                         FlatCheckBox1.Checked = False
-                                        FlatCheckBox1.Text = "Sin Producción "
+                                        FlatCheckBox1.Text = "Sin Producción"
                                         iniciarProduccion = False
                                         actualizarProduccion = False
                                         iniciarProduccionPolloProductos = False
@@ -184,6 +184,7 @@ Partial Public Class TransferenciasDetalle
                                         actualizarProduccionProducto = False
                                         actualizarProduccionDevolucion = False
                                         IniciarProduccionPollosProductos("Producción iniciada")
+                                        Exit For
                                     End If
                                 End If
                             End If
@@ -245,7 +246,13 @@ Partial Public Class TransferenciasDetalle
         Dim dirfile As String = dirDestino
         Dim i As Integer
 
-        Dim ArrFile() As String = Directory.GetFiles(dirfile)
+        Dim ArrFile() As String = {}
+        Try
+            ArrFile = Directory.GetFiles(dirfile)
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Ha ocurrido un error al intentar leer los archivos!")
+            Exit Sub
+        End Try
 
         For i = 0 To ArrFile.Length - 1
             Try
@@ -283,10 +290,11 @@ Partial Public Class TransferenciasDetalle
                     Dim Dato16 As String = ""
                     'DATOS PRODUCTOS PERMANENTES FIN
 
-                    Dim sFileString As StreamReader = New StreamReader(archivo, System.Text.Encoding.GetEncoding(1252))
+                    Using sFileString As StreamReader = New StreamReader(archivo, System.Text.Encoding.GetEncoding(1252))
                     Dim strOraciones As String = ""
                     Dim strOracion As New ArrayList
                     Dim z As Integer = 0
+                    Dim ticketProcesado As String = ""
 
                     Do
                         'Lee cada renglon
@@ -301,7 +309,7 @@ Partial Public Class TransferenciasDetalle
 
                             z = z + 1
                             DatoNumBascula = Mid(reg, 1, 2)
-                            DatoNumTicketBal = Mid(reg, 3, 10) 'SOLO si ES la primera iteracion valida que no exista, las otras iteraciones imprime igual
+                            DatoNumTicketBal = Mid(reg, 3, 10) 'SOLO si ES la primera iteracion valida que no exista, las otras iteraciones de ese ticket siguen ese resultado
 
                             If z = 1 Then
                                 Dim CodTicketBalDet = funcion.Descripcion_Tabla("NUMTICKETBAL", "TRANSFERENCIABALANCEADO", "NUMBASCULA = '" & DatoNumBascula.Replace("'", "''") & "' AND ESTADO = 1 AND NUMTICKETBAL ", DatoNumTicketBal, EmpCodigo)
@@ -339,9 +347,11 @@ Partial Public Class TransferenciasDetalle
                                                                                        Dato4, Dato5, Dato6, Dato7, Dato8, Dato9, Dato10, Dato11, Dato12, Dato13, Dato14, Dato15, Dato16,
                                                                                        UsuCodigo, EmpCodigo)
                                     End If
+                                Else
+                                    ticketProcesado = DatoNumBascula & DatoNumTicketBal
                                 End If
                                 'VALIDA SI NO EXISTE TICKET POR EMPRESA
-                            Else
+                            ElseIf DatoNumBascula & DatoNumTicketBal <> ticketProcesado Then
                                 'CARGA LAS DEMAS ITERACIONES
                                 DatoFecha = Mid(reg, 13, 2) + "/" + Mid(reg, 15, 2) + "/" + Mid(reg, 17, 4)
                                 DatoNumProducto = Mid(reg, 21, 10)
@@ -379,6 +389,7 @@ Partial Public Class TransferenciasDetalle
                         End If
                     Loop Until strOraciones Is Nothing
                     sFileString.Close()
+                    End Using
 
                     File.Delete(archivo)
 
