@@ -225,7 +225,7 @@ Partial Public Class TransferenciasDetalle
                     Dim canFaltante As Decimal = 0
 
                     For o = 1 To detTransferencias.Rows.Count
-                        If EstadoDetalle = 2 And i <> Linea Then
+                        If EstadoDetalle = 2 And o <> Linea Then
                             If detTransferencias.Rows(o - 1)("CodProducto") = TextBox6.Tag Then
                                 canFaltante = canFaltante + detTransferencias.Rows(o - 1)("Cantidad")
                             End If
@@ -299,8 +299,8 @@ Partial Public Class TransferenciasDetalle
                     End If
 
                 Catch ex As Exception
-                    Principal.Mensaje("Ocurrio un Error! Vuelva a intentar")
-                    Exit Sub
+                    Principal.Mensaje("Ocurrio un Error! Vuelva a intentar" & vbCrLf & ex.Message, WinPopup1)
+                    Exit For
                 End Try
 
                 Call TxtMoneda3_Validated(Nothing, Nothing)
