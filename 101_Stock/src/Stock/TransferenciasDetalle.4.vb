@@ -39,6 +39,11 @@ Partial Public Class TransferenciasDetalle
                 End If
             End If
 
+            If Not IsDate(Fecha1.Text) Then
+                Principal.Mensaje("Ingrese una fecha", WinPopup1)
+                Fecha1.Focus()
+                Exit Sub
+            End If
             If Principal.funcion.Validar_Tabla_Sin_Empresa("CODANULADO", "COMPROBANTEANULADOSTOCK C INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = C.CODCOMPROBANTE ", "C.CODCOMPROBANTE = " & TextBox3.Tag & "  " & " AND TC.TRANSFERENCIAS = 1  " & " AND (FECHACOMPROBANTE = '" & Fecha1.Text & "' OR  YEAR(FECHACOMPROBANTE) = " & CDate(Fecha1.Text).Year & ") AND NUMCOMPROBANTE", TextBox4.Text) > 0 Then
                 Principal.Mensaje("No se puede usar este Número de comprobante porque ya fue anulado. Favor verifique rango de comprobantes", WinPopup1)
                 TextBox4.Text = ""
@@ -232,6 +237,7 @@ Partial Public Class TransferenciasDetalle
                             Principal.Mensaje("Registro grabado con Numero " & TextBox4.Text, WinPopup1)
                         Else
                             Principal.Mensaje("Registro grabado correctamente", WinPopup1)
+                        End If
                             Dim comprobanteElectronico As Short = CShort(Principal.funcion.Validar_Tabla("ELECTRONICO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", CStr(TextBox3.Tag), CStr(Principal.EmpCodigo)))
                             If comprobanteElectronico = 1 Then
                                 Dim sistema As New Funcion.Sistema()
@@ -252,7 +258,6 @@ Partial Public Class TransferenciasDetalle
                                     Exit Sub
                                 End If
                             End If
-                        End If
                     End If
 
                     HabilitarBotones()
