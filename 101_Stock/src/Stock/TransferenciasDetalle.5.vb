@@ -287,11 +287,11 @@ Partial Public Class TransferenciasDetalle
                                     interno = funcion.Validar_Tabla_Sin_Empresa("CODPRODUCTO", "ENVASE", "CODENVASE", dtEnvase.Rows(i).Item("CODENVASE"))
                                     'Si no tiene codproducto--> sacar de bxu
                                     If interno = 0 Then
-                                        ' Each entry starts with a space, so a match is never at
-                                        ' index 0. A result of -1 means the number is not listed
-                                        ' yet.
-                                        Result = BXUEnvase.IndexOf(dtEnvase.Rows(i).Item("NumEnvase").ToString.Trim())
-                                        If Result <= 0 Then
+                                        ' The search includes the leading space and trailing
+                                        ' comma, so only a whole number matches. A result of -1
+                                        ' means the number is not listed yet.
+                                        Result = BXUEnvase.IndexOf(" " & dtEnvase.Rows(i).Item("NumEnvase").ToString.Trim() & ",")
+                                        If Result < 0 Then
                                             BXUEnvase = BXUEnvase & " " & dtEnvase.Rows(i).Item("NumEnvase").ToString.Trim() & ","
                                         End If
                                     End If
