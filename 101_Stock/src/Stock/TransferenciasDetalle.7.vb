@@ -546,7 +546,7 @@ Partial Public Class TransferenciasDetalle
 
         ' Users whose level is not 1 may only use depots owned by SucCodigo. This repeats the
         ' lookup filter at 189 for codes typed directly into the box.
-        If funcion.Descripcion_Tabla("CODSUCURSALPERTENECE", "SUCURSAL", "CODSUCURSAL",
+        If TextBox1.Text <> "" And funcion.Descripcion_Tabla("CODSUCURSALPERTENECE", "SUCURSAL", "CODSUCURSAL",
                                      TextBox1.Tag, EmpCodigo) <> SucCodigo And Not UsuNivel = 1 Then
             Mensaje("Este depósito no pertenece a esta sucursal.", WinPopup1)
             TextBox1.Text = ""
