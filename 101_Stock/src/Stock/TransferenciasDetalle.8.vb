@@ -49,6 +49,8 @@ Partial Public Class TransferenciasDetalle
                     If Me.TextBox3.Tag = funcion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", "75", EmpCodigo) Or Me.TextBox3.Tag = funcion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", "315", EmpCodigo) Then
                         If usarDestino Then
                             Me.TextBox20.Text = funcion.Descripcion_Tabla("NROTIMBRADO", "DETPC", "CODSUCURSAL = " & Me.codSucursalPerteneceDestino & " AND CODCOMPROBANTE = " & Me.TextBox3.Tag & " AND IP", IpMaquina, EmpCodigo)
+
+                            If Me.TextBox20.Text = "0" Then Me.TextBox20.Text = ""
                         Else
                             Me.TextBox20.Text = funcion.Descripcion_Tabla("NROTIMBRADO", "DETPC", "CODSUCURSAL = " & Me.codSucursalPertenece & " AND CODCOMPROBANTE = " & Me.TextBox3.Tag & " AND IP", IpMaquina, EmpCodigo)
 
@@ -71,7 +73,7 @@ Partial Public Class TransferenciasDetalle
                             Me.TextBox4.Tag = Me.TextBox4.Text
                             Me.TextBox4.Text = ""
                             If Me.TextBox3.Text.Trim <> "76" Then
-                                If TextBox4.Text.Length < 13 Then
+                                If CStr(Me.TextBox4.Tag).Length <= 13 Then
                                     Me.TextBox4.Text = CStr(Me.TextBox4.Tag).PadLeft(13, "0"c)
                                 Else
                                     Mensaje("El rango de la factura es Incorrecto. Verifique!", Me.WinPopup1)
@@ -88,7 +90,7 @@ Partial Public Class TransferenciasDetalle
                             Me.TextBox4.Tag = Me.TextBox4.Text
                             Me.TextBox4.Text = ""
                             If Me.TextBox3.Text.Trim <> "76" Then
-                                If TextBox4.Text.Length < 13 Then
+                                If CStr(Me.TextBox4.Tag).Length <= 13 Then
                                     Me.TextBox4.Text = CStr(Me.TextBox4.Tag).PadLeft(13, "0"c)
                                 Else
                                     Mensaje("El rango de la factura es Incorrecto. Verifique!", Me.WinPopup1)
@@ -139,12 +141,14 @@ Partial Public Class TransferenciasDetalle
 
     Private Sub TextBox4_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox4.Validated
         If Me.cmdGrabar.Enabled = True Then
+            If IsDate(Me.Fecha1.Text) Then
             If funcion.Validar_Tabla("CODTRANSFERENCIA", "TRANFERENCIA", "CODCOMPROBANTE = " & Me.TextBox3.Tag & " " & " AND (FECHATRANSFERENCIA = '" & Me.Fecha1.Text & "' OR  YEAR(FECHATRANSFERENCIA) = " & CDate(Me.Fecha1.Text).Year & ") AND NUMTRANSFERENCIA", Me.TextBox4.Text, EmpCodigo) > 0 Then
                 Mensaje("Número de comprobante ya existe", Me.WinPopup1) : Me.TextBox4.Text = "" : Me.TextBox4.Focus()
             End If
 
             If funcion.Validar_Tabla_Sin_Empresa("CODANULADO", "COMPROBANTEANULADOSTOCK C INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = C.CODCOMPROBANTE ", "C.CODCOMPROBANTE = " & Me.TextBox3.Tag & "  " & " AND TC.TRANSFERENCIAS = 1  " & " AND (FECHACOMPROBANTE = '" & Me.Fecha1.Text & "' OR  YEAR(FECHACOMPROBANTE) = " & CDate(Me.Fecha1.Text).Year & ") AND NUMCOMPROBANTE", Me.TextBox4.Text) > 0 Then
                 Mensaje("No se puede usar este Número de comprobante porque ya fue anulado. Favor verifique rango de comprobantes", Me.WinPopup1) : Me.TextBox4.Text = "" : Me.TextBox4.Focus()
+            End If
             End If
 
             If Me.TextBox3.Text = "75" Or Me.TextBox3.Text.Trim = "315" Then
