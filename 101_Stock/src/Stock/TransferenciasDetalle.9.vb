@@ -195,8 +195,8 @@ Partial Public Class TransferenciasDetalle
                                     Dim Mensaj As String
                                     Mensaj = "Este producto solo posee " & stockv & " en la sucursal " & Label2.Text
                                     Principal.Mensaje(Mensaj, WinPopup1)
-                                    TxtMoneda33.TextoSQL(stock)
-                                    TxtMoneda3.TextoSQL(stock)
+                                    TxtMoneda33.TextoSQL(stock - totcant)
+                                    TxtMoneda3.TextoSQL(stock - totcant)
                                     TxtMoneda3.Focus()
                                     Exit Sub
                                 End If
@@ -248,7 +248,7 @@ Partial Public Class TransferenciasDetalle
                 TxtMoneda28_Validated(sender, e)
             Else
                 TxtMoneda28.TextoSQL(1)
-                TxtMoneda30.TextoSQL(0)
+                TxtMoneda30.TextoSQL(Math.Round(Peso, CInt(Principal.CANDECIMALESCANTIDAD)))
             End If
             Dim Controlpeso, Controlstock As Byte
             Controlpeso = Principal.funcion.Validar_Tabla("CONTROLARPESO", "ENVASE", "CODENVASE", TextBox19.Tag, Principal.EmpCodigo)
