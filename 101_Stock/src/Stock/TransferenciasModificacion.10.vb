@@ -76,9 +76,9 @@ Partial Public Class TransferenciasModificacion
         Dim nodoXml As System.Xml.XmlNode
         For Each nodoXml In configXml("configuration")("Usuario")
             If nodoXml.Name = "add" Then
-                ' The form is maximized whenever a key equal to its Name is present, and the
-                ' stored value is not read.
-                If nodoXml.Attributes.GetNamedItem("key").Value = Me.Name.ToString Then
+                ' The form is maximized when a key equal to its Name is present and its
+                ' stored value is 1.
+                If nodoXml.Attributes.GetNamedItem("key").Value = Me.Name.ToString AndAlso Val(nodoXml.Attributes.GetNamedItem("value").Value) = 1 Then
                     Me.WindowState = FormWindowState.Maximized
                 End If
                 If nodoXml.Attributes.GetNamedItem("key").Value = "TransferenciasColor1" Then
@@ -187,9 +187,9 @@ Partial Public Class TransferenciasModificacion
                     Dim detalle As Long
                     For detalle = 0 To detTarjeta.Rows.Count - 1
                         ' A range is refused when either of its ends falls inside an existing
-                        ' range of the same product. The check runs only while EstadoDetalle2 is
-                        ' 0.
-                        If ((CDbl(TextBox9.Text.Trim) >= CDbl(detTarjeta.Rows(detalle)("DesdeCodigo")) And CDbl(TextBox9.Text.Trim) <= CDbl(detTarjeta.Rows(detalle)("HastaCodigo")) Or CDbl(TextBox20.Text.Trim) >= CDbl(detTarjeta.Rows(detalle)("DesdeCodigo")) And CDbl(TextBox20.Text.Trim) <= CDbl(detTarjeta.Rows(detalle)("HastaCodigo"))) And EstadoDetalle2 = 0) And detTarjeta.Rows(detalle)("CodProducto") = TextBox6.Tag Then
+                        ' range of the same product, or when it contains such a range. The check
+                        ' runs only while EstadoDetalle2 is 0.
+                        If ((CDbl(TextBox9.Text.Trim) >= CDbl(detTarjeta.Rows(detalle)("DesdeCodigo")) And CDbl(TextBox9.Text.Trim) <= CDbl(detTarjeta.Rows(detalle)("HastaCodigo")) Or CDbl(TextBox20.Text.Trim) >= CDbl(detTarjeta.Rows(detalle)("DesdeCodigo")) And CDbl(TextBox20.Text.Trim) <= CDbl(detTarjeta.Rows(detalle)("HastaCodigo")) Or CDbl(TextBox9.Text.Trim) <= CDbl(detTarjeta.Rows(detalle)("DesdeCodigo")) And CDbl(TextBox20.Text.Trim) >= CDbl(detTarjeta.Rows(detalle)("HastaCodigo"))) And EstadoDetalle2 = 0) And detTarjeta.Rows(detalle)("CodProducto") = TextBox6.Tag Then
                             Mensajes("El Rango ingresado no es válido...")
                             TextBox9.Focus()
                             Exit Sub
