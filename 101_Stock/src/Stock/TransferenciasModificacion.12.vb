@@ -366,7 +366,7 @@ Partial Public Class TransferenciasModificacion
                 detaux.DefaultView.RowFilter = "CODDSN = " & detDsn.Rows(i).Item("CODDSN") & " "
 
                 If detaux.DefaultView.Count > 0 Then
-                    detEquipoModificacion.DefaultView(0).Delete()
+                    detEquipoModificacion.Rows(detaux.Rows.IndexOf(detaux.DefaultView(0).Row)).Delete()
                 End If
 
                 detaux.DefaultView.RowFilter = ""
