@@ -355,6 +355,7 @@ Partial Public Class TransferenciasModificacion
         For line = 0 To detSimcard.Rows.Count - 1
             If TextBox22.Tag = detSimcard.Rows(line).Item("CodSimcard") Then
                 Call Mensajes("SIMCARD ya fue cargado en el detalle...")
+                detSimcard.DefaultView.RowFilter = ""
                 TextBox22.Focus()
                 Exit Sub
             End If
