@@ -418,6 +418,7 @@ Partial Public Class TransferenciasModificacion
 
         If TextBox6.Text = "" Then
             Mensajes("El codigo ingresado no existe")
+            txtFocus.Text = "nolimpia"
             TextBox6.Focus()
             Return
         End If
