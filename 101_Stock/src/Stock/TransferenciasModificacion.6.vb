@@ -211,8 +211,10 @@ Partial Public Class TransferenciasModificacion
                     If detSimcard.DefaultView.Count <> detTransferencias.Rows(i).Item("Cantidad") Then
                         Mensajes("Cantidad de Códigos Generados no corresponde a la cantidad ingresada en el Detalle de la Transferencia...")
                         dgDetalle.Select(i)
+                        detSimcard.DefaultView.RowFilter = ""
                         Exit Sub
                     End If
+                    detSimcard.DefaultView.RowFilter = ""
                 End If
             Next
             ' The button caption tells a new voucher from a modification. The authorization and
