@@ -352,7 +352,10 @@ Partial Public Class TransferenciasModificacion
             TxtMoneda2.DataBindings.Clear()
             TxtMoneda1.TextoSQL(TxtMoneda1.Text)
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
-        Catch
+        Catch ex As Exception
+            TxtMoneda1.Text = ""
+            TxtMoneda2.Text = ""
+            Mensajes(ex.Message)
         Finally
             If TxtMoneda1.Text.Length = 0 Or TxtMoneda2.Text.Length = 0 Then
                 Mensajes("No existe una cotización cargada para la fecha " & Fecha1.FechaCadena & " , por favor ingrese una")
