@@ -11,7 +11,7 @@ Partial Public Class TransferenciasModificacion
 
     Private Sub TextBox6_Validated(sender As Object, e As EventArgs) Handles TextBox6.Validated
         If Not TextBox6.Text = "" Then
-            Dim dato1 As Long = funcion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox6.Text, EmpCodigo & " AND PRODUCTOACTIVO = 1")
+            Dim dato1 As Long = funcion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox6.Text.Replace("'", "''"), EmpCodigo & " AND PRODUCTOACTIVO = 1")
             CodSucursalDestino = funcion.Validar_Tabla("SUCURSALDESTINO", "TRANFERENCIA", "CODTRANSFERENCIA", Val(TextBox8.Text), EmpCodigo)
             If Not dato1 = 0 Then
                 Dim i As Integer
@@ -144,9 +144,9 @@ Partial Public Class TransferenciasModificacion
     Private Sub TextBox6_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox6.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox7.Focus()
+                TxtMoneda2.Focus()
             Case Keys.Down
-                TxtMoneda1.Focus()
+                TextBox7.Focus()
         End Select
     End Sub
 
