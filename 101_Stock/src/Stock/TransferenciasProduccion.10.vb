@@ -137,7 +137,8 @@ Partial Public Class TransferenciasProduccion
                                 actualizarProduccionDevolucion = False
                                 TextBox6.Focus()
                                 ' The row was already added above, so exiting here keeps it in
-                                ' detTransferencias but skips MakeTotales.
+                                ' detTransferencias; totals are recomputed before leaving.
+                                Call MakeTotales()
                                 Exit Sub
                             ElseIf funcion.Validar_Tabla("P.CODPRODUCCION", "PRODUCCIONPOLLO P " &
                                              "INNER JOIN PRODUCCIONPOLLODETALLE PD ON PD.CODPRODUCCION = P.CODPRODUCCION",
@@ -436,8 +437,8 @@ Partial Public Class TransferenciasProduccion
             End If
 
         End If
-        ' Totals are recomputed only on paths that reach here. Every Exit Sub above skips this
-        ' call.
+        ' Totals are recomputed only on paths that reach here. The other Exit Sub paths above
+        ' skip this call.
         Call MakeTotales()
 
     End Sub
