@@ -212,7 +212,8 @@ Partial Public Class TransferenciasProduccion
                 If (MiCantidadMinima > 0 Or MiCantidadMaxima > 0) Then
                     ' Both bounds are inclusive. A failing line stops here, so it is neither added
                     ' nor cleared.
-                    If Not (MiPesoPromedio >= MiCantidadMinima And MiPesoPromedio <= MiCantidadMaxima) Then
+                    If Not (MiPesoPromedio >= MiCantidadMinima And (MiCantidadMaxima = 0 Or MiPesoPromedio <= MiCantidadMaxima)) Then
+                        txtFocus.Text = "nolimpia"
                         MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Transferencia")
                         TxtMoneda33.Focus()
                         Exit Sub
