@@ -26,18 +26,19 @@ Partial Public Class TransferenciasProduccion
         ' next save adds a new row.
         If EstadoDetalle9 = 2 Then
 
-            dtEnvase.Rows.Item(Linea_9).Item("CodProducto") = TextBox13.Tag
-            dtEnvase.Rows.Item(Linea_9).Item("CodEnvase") = TextBox19.Tag
-            dtEnvase.Rows.Item(Linea_9).Item("NumEnvase") = TextBox19.Text
-            dtEnvase.Rows.Item(Linea_9).Item("Envase") = Label39.Text
-            dtEnvase.Rows.Item(Linea_9).Item("Cantidad") = TxtMoneda28.Text
-            dtEnvase.Rows.Item(Linea_9).Item("Peso") = TxtMoneda26.Text
-            dtEnvase.Rows.Item(Linea_9).Item("SubTotal") = TxtMoneda30.Text
-            dtEnvase.Rows.Item(Linea_9).Item("Lote") = TxtMoneda7.Text
+            Dim filaEnvase As DataRow = dtEnvase.DefaultView.Item(Linea_9).Row
+            filaEnvase.Item("CodProducto") = TextBox13.Tag
+            filaEnvase.Item("CodEnvase") = TextBox19.Tag
+            filaEnvase.Item("NumEnvase") = TextBox19.Text
+            filaEnvase.Item("Envase") = Label39.Text
+            filaEnvase.Item("Cantidad") = TxtMoneda28.Text
+            filaEnvase.Item("Peso") = TxtMoneda26.Text
+            filaEnvase.Item("SubTotal") = TxtMoneda30.Text
+            filaEnvase.Item("Lote") = TxtMoneda7.Text
             ' ControlarPeso and ControlarStock are read from the container table on every save, so
             ' a row keeps the flags it had when it was saved.
-            dtEnvase.Rows.Item(Linea_9).Item("ControlarPeso") = funcion.Validar_Tabla("CONTROLARPESO", "ENVASE", "CODENVASE", TextBox19.Tag, EmpCodigo)
-            dtEnvase.Rows.Item(Linea_9).Item("ControlarStock") = funcion.Validar_Tabla("CONTROLARSTOCK", "ENVASE", "CODENVASE", TextBox19.Tag, EmpCodigo)
+            filaEnvase.Item("ControlarPeso") = funcion.Validar_Tabla("CONTROLARPESO", "ENVASE", "CODENVASE", TextBox19.Tag, EmpCodigo)
+            filaEnvase.Item("ControlarStock") = funcion.Validar_Tabla("CONTROLARSTOCK", "ENVASE", "CODENVASE", TextBox19.Tag, EmpCodigo)
 
             Linea_9 = 0
             EstadoDetalle9 = 0
@@ -423,7 +424,7 @@ Partial Public Class TransferenciasProduccion
                 ' The range is checked only when a limit is greater than zero. If it fails, the
                 ' panel stays open for correction.
                 If pmin > 0 Or pmax > 0 Then
-                    If Not (cant >= pmin And cant <= pmax) Then
+                    If Not (cant >= pmin And (pmax = 0 Or cant <= pmax)) Then
                         MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Transferencia")
                         TextBox19.Focus()
                         Exit Sub
@@ -577,7 +578,7 @@ Partial Public Class TransferenciasProduccion
             ' With no containers, the scanned weight itself is checked against the limits, not an
             ' average.
             If pmin > 0 Or pmax > 0 Then
-                If Not (peso >= pmin And peso <= pmax) Then
+                If Not (peso >= pmin And (pmax = 0 Or peso <= pmax)) Then
                     MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Transferencia")
                     LimpiarDetalle()
                     TextBox6.Focus()
