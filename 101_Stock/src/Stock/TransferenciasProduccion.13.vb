@@ -178,7 +178,7 @@ Partial Public Class TransferenciasProduccion
                 cotizacion = funcion.Descripcion_Tabla("''), " & "(COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", codproduccion, EmpCodigo)
                 costoactual = costoactual * CDec(TxtMoneda1.Text) / cotizacion
             End If
-            Dim cantidad As Decimal = funcion.Descripcion_Tabla("''), " & "(CANTIDAD", "PRODUCTOSUCURSAL", "CODPRODUCTO = " & Principal.CODPOLLO & " AND CANTIDAD > 0 AND CODSUCURSAL = " & TextBox1.Tag & " AND CODSUCLOTE = " & TextBox10.Tag & " ---", TextBox1.Tag, EmpCodigo)
+            Dim cantidad As Decimal = funcion.Descripcion_Tabla("''), " & "(CANTIDAD", "PRODUCTOSUCURSAL", "CODPRODUCTO = " & Principal.CODPOLLO & " AND CANTIDAD > 0 AND CODSUCURSAL = " & TextBox1.Tag & If(TextBox10.Text.Trim <> "", " AND CODSUCLOTE = " & TextBox10.Tag, "") & " ---", TextBox1.Tag, EmpCodigo)
 
             TxtMoneda3.TextoSQL(cantidad)
             TxtMoneda8.TextoSQL(costoactual)
@@ -207,7 +207,7 @@ Partial Public Class TransferenciasProduccion
                 cotizacion = funcion.Descripcion_Tabla("''), " & "(COTIZACION1", "PRODUCCIONGALLINA", "CODPRODUCCION", codproduccion, EmpCodigo)
                 costoactual = costoactual * CDec(TxtMoneda1.Text) / cotizacion
             End If
-            Dim cantidad As Decimal = funcion.Descripcion_Tabla("''), " & "(CANTIDAD", "PRODUCTOSUCURSAL", "CODPRODUCTO = " & Principal.CODPOLLO & " AND CANTIDAD > 0 AND CODSUCURSAL = " & TextBox1.Tag & " AND CODSUCLOTE = " & TextBox10.Tag & " ---", TextBox1.Tag, EmpCodigo)
+            Dim cantidad As Decimal = funcion.Descripcion_Tabla("''), " & "(CANTIDAD", "PRODUCTOSUCURSAL", "CODPRODUCTO = " & Principal.CODPOLLO & " AND CANTIDAD > 0 AND CODSUCURSAL = " & TextBox1.Tag & If(TextBox10.Text.Trim <> "", " AND CODSUCLOTE = " & TextBox10.Tag, "") & " ---", TextBox1.Tag, EmpCodigo)
             TxtMoneda3.TextoSQL(cantidad)
             TxtMoneda8.TextoSQL(costoactual)
 
