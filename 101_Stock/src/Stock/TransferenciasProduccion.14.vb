@@ -100,7 +100,7 @@ Partial Public Class TransferenciasProduccion
                             If funcion.Validar_Tabla("P.CODPRODUCCION", "PRODUCCIONPOLLO P INNER JOIN PRODUCCIONPOLLODETALLE PD ON PD.CODPRODUCCION = P.CODPRODUCCION", "P.FECHAFIN IS NULL AND CODSUCLOTE = " & TextBox9.Tag & " AND P.CODSUCURSAL", TextBox2.Tag, EmpCodigo) > 0 Then
                                 MsgBox("Existe un proceso de Producción en curso", vbInformation, "Iniciar Producción")
                                 FlatCheckBox1.Checked = False
-                                FlatCheckBox1.Text = "Sin Producción "
+                                FlatCheckBox1.Text = "Sin Producción"
                                 iniciarProduccion = False
                                 actualizarProduccion = False
                                 iniciarProduccionPolloProductos = False
@@ -227,7 +227,7 @@ Partial Public Class TransferenciasProduccion
                             If funcion.Validar_Tabla("P.CODPRODUCCION", "PRODUCCIONGALLINA P INNER JOIN PRODUCCIONGALLINADETALLE PD ON PD.CODPRODUCCION = P.CODPRODUCCION", "P.FECHAFIN IS NULL AND CODSUCLOTE = " & TextBox9.Tag & " AND P.CODSUCURSAL", TextBox2.Tag, EmpCodigo) > 0 Then
                                 MsgBox("Existe un proceso de Producción de Gallinas en curso", vbInformation, "Iniciar Producción Gallinas")
                                 FlatCheckBox2.Checked = False
-                                FlatCheckBox2.Text = "Sin Producción"
+                                FlatCheckBox2.Text = "Sin Producción Gallina"
                                 iniciarProduccion = False
                                 actualizarProduccion = False
                                 iniciarProduccionPolloProductos = False
@@ -249,10 +249,10 @@ Partial Public Class TransferenciasProduccion
                                 actualizarProduccionProducto = False
                                 actualizarProduccionDevolucion = False
 
-                                ' Unlike the chick and hen branches, there is no Exit For after
-                                ' this start, so each remaining row is checked against the lot
-                                ' again.
+                                ' As in the chick and hen branches, the loop ends after this
+                                ' start.
                                 IniciarProduccionGallinaProductos("Producción iniciada")
+                                Exit For
                             End If
                         Else
                             If funcion.Validar_Tabla("P.CODPRODUCCION", "PRODUCCIONPOLLO P INNER JOIN PRODUCCIONPOLLODETALLE PD ON PD.CODPRODUCCION = P.CODPRODUCCION", "P.FECHAFIN IS NULL AND CODSUCLOTE = " & TextBox9.Tag & " AND P.CODSUCURSAL", TextBox2.Tag, EmpCodigo) > 0 Then
@@ -281,6 +281,7 @@ Partial Public Class TransferenciasProduccion
                                 actualizarProduccionDevolucion = False
 
                                 IniciarProduccionPollosProductos("Producción iniciada")
+                                Exit For
                             End If
                         End If
                     End If
