@@ -22,7 +22,7 @@ Partial Public Class TransferenciasProduccion
                 strArchivo = aryArchivos(I)
                 Try
                     'Lee el archivo
-                    Dim sr As New StreamReader(strArchivo, System.Text.Encoding.GetEncoding(1252))
+                    Using sr As New StreamReader(strArchivo, System.Text.Encoding.GetEncoding(1252))
                     Dim fila As String = ""
                     Dim varri As New ArrayList
                     Dim cont As Integer = 0
@@ -123,7 +123,7 @@ Partial Public Class TransferenciasProduccion
                         End If
                     Loop While Not fila Is Nothing
 
-                    sr.Close()
+                    End Using
 
                     File.Delete(strArchivo)
 
@@ -233,7 +233,7 @@ Partial Public Class TransferenciasProduccion
                     Dim cantTotal As Decimal = 0
 
                     For r As Integer = 1 To detTransferencias.Rows.Count
-                        If EstadoDetalle = 2 And I <> Linea Then
+                        If EstadoDetalle = 2 And r <> Linea Then
                             If detTransferencias.Rows(r - 1).Item("CodProducto") = TextBox6.Tag Then
                                 cantTotal += CDec(detTransferencias.Rows(r - 1).Item("Cantidad"))
                             End If
