@@ -23,9 +23,13 @@ Partial Public Class TransferenciasProduccion
         ConsultaFactura = New JalreNix.ReEnvio_ReConsulta(URL)
         Dim respuesta As JalreNix.ReEnvio_ReConsulta
         Dim vnumfactura = funcion.Descripcion_Tabla("NUMTRANSFERENCIA", "TRANFERENCIA", "CODTRANSFERENCIA", numtransf, EmpCodigo)
-        ' The stored number must be at least 13 characters or Substring throws. It splits as 3 + 3
+        ' A stored number shorter than 13 characters stops the resend. It splits as 3 + 3
         ' + 7, so the first 3 are the establishment, the next 3 the emission point and the last 7
         ' the sequence.
+        If Len(vnumfactura) < 13 Then
+            MsgBox("No se encontró el numero de transferencia")
+            Exit Sub
+        End If
         Dim Establecimiento = vnumfactura.Substring(0, 3)
         Dim PtoEmision = vnumfactura.Substring(3, 3)
         Dim Secuencia = vnumfactura.Substring(6, 7)
