@@ -62,10 +62,10 @@ Partial Public Class TransferenciasProduccion
             If xmlNodos.Name = "add" Then
 
                 If xmlNodos.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(xmlNodos.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(xmlNodos.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If xmlNodos.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(xmlNodos.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(xmlNodos.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
