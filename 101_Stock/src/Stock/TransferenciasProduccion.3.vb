@@ -27,6 +27,12 @@ Partial Public Class TransferenciasProduccion
             Exit Sub
         End If
 
+        If Not IsDate(Fecha1.Text) Then
+            Mensaje("Ingrese una fecha", Me.WinPopup1)
+            Fecha1.Focus()
+            Exit Sub
+        End If
+
         If funcion.Validar_Tabla_Sin_Empresa("CODANULADO", "COMPROBANTEANULADOSTOCK C INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = C.CODCOMPROBANTE ", "C.CODCOMPROBANTE = " & TextBox3.Tag & "  " & " AND TC.TRANSFERENCIAS = 1  " &
                               " AND (FECHACOMPROBANTE = '" & Me.Fecha1.Text & "' OR  YEAR(FECHACOMPROBANTE) = " & CDate(Me.Fecha1.Text).Year & ") AND NUMCOMPROBANTE", TextBox4.Text) > 0 Then
             Mensaje("No se puede usar esete Número de comprobante porque ya fue anulado. Favor verifique rango de comprobantes", Me.WinPopup1)
@@ -290,6 +296,7 @@ Partial Public Class TransferenciasProduccion
                 Mensaje("Registro grabado con Numero " & TextBox4.Text, Me.WinPopup1)
             Else
                 Mensaje("Registro grabado correctamente", Me.WinPopup1)
+            End If
 
 
                 Dim fact_electronica As Int16 = funcion.Validar_Tabla("ELECTRONICO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", TextBox3.Tag, EmpCodigo)
@@ -321,7 +328,6 @@ Partial Public Class TransferenciasProduccion
                     End If
 
                 End If
-            End If
 
         Else
             ' MODIFICAR
