@@ -266,9 +266,9 @@ Partial Public Class TransferenciasProduccion
             For i = 0 To dtEnvase.Rows.Count - 1
                 iEnvase = funcion.Validar_Tabla_Sin_Empresa("CODPRODUCTO", "ENVASE", "CODENVASE", dtEnvase.Rows(i)("CODENVASE"))
                 If iEnvase = 0 Then
-                    ' Every entry is written with a leading space, so a match is never at index 0.
-                    ' The test only skips names that are already listed.
-                    If msgEnv.IndexOf(dtEnvase.Rows(i)("NumEnvase").ToString.Trim) <= 0 Then msgEnv = msgEnv & " " & dtEnvase.Rows(i)("NumEnvase").ToString.Trim & ","
+                    ' Every entry is written with a leading space and a trailing comma, so the
+                    ' search looks for the whole entry. The test only skips names that are already listed.
+                    If msgEnv.IndexOf(" " & dtEnvase.Rows(i)("NumEnvase").ToString.Trim & ",") < 0 Then msgEnv = msgEnv & " " & dtEnvase.Rows(i)("NumEnvase").ToString.Trim & ","
                 End If
             Next
             ' Remove drops the trailing comma, so " A, B," becomes " A, B". The warning uses
