@@ -52,9 +52,13 @@ Partial Public Class TransferenciasProduccion
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
 
         Catch
+            TxtMoneda1.DataBindings.Clear()
+            TxtMoneda2.DataBindings.Clear()
+            TxtMoneda1.Text = ""
+            TxtMoneda2.Text = ""
 
         Finally
-            ' The Catch is empty, so a failed rate lookup gives no error of its own. This check in
+            ' A failed rate lookup blanks both rate boxes in the Catch. This check in
             ' Finally is the only warning, and it shows when either rate box is blank.
             If TxtMoneda1.Text.Length = 0 Or TxtMoneda2.Text.Length = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & Fecha1.FechaCadena & " , por favor ingrese una", WinPopup1)
