@@ -505,7 +505,7 @@ Partial Public Class TransferenciasProduccion
 
             ' Users other than level 1 may only pick warehouses whose CODSUCURSALPERTENECE equals
             ' SucCodigo. This is the same restriction the '*' search applies.
-            If funcion.Descripcion_Tabla("CODSUCURSALPERTENECE", "SUCURSAL", "CODSUCURSAL", TextBox1.Tag, EmpCodigo) <> SucCodigo And UsuNivel <> 1 Then
+            If TextBox1.Text <> "" AndAlso funcion.Descripcion_Tabla("CODSUCURSALPERTENECE", "SUCURSAL", "CODSUCURSAL", TextBox1.Tag, EmpCodigo) <> SucCodigo And UsuNivel <> 1 Then
                 Mensaje("Este depósito no pertenece a esta sucursal.", WinPopup1)
                 TextBox1.Text = ""
                 Label2.Text = ""
