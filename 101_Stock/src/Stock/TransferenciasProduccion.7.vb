@@ -58,7 +58,7 @@ Partial Public Class TransferenciasProduccion
                         End If
                     End If
 
-                    If TextBox3.Text <> "76" Then
+                    If TextBox3.Text <> "76" And TextBox4.Text <> "" Then
                         If TextBox4.Text.Length < 13 Then
                             TextBox4.Text = TextBox4.Text.PadLeft(13, "0")
                         Else
@@ -144,7 +144,7 @@ Partial Public Class TransferenciasProduccion
                                                      "ON TC.CODCOMPROBANTE = C.CODCOMPROBANTE ", "C.CODCOMPROBANTE = " & TextBox3.Tag & "  " &
                                                                                                  " AND TC.TRANSFERENCIAS = 1  " &
                                                                                                  " AND (FECHACOMPROBANTE = '" & Fecha1.Text.Replace("'", "''") & "' OR " &
-                                                                                                 " YEAR(FECHACOMPROBANTE) = " & CDate(Fecha1.Text).Year & ")" &
+                                                                                                 " YEAR(FECHACOMPROBANTE) = " & If(IsDate(Fecha1.Text), CDate(Fecha1.Text).Year, 0) & ")" &
                                                                                                  " AND NUMCOMPROBANTE", TextBox4.Text) > 0 Then
                 Mensaje("No se puede usar este Número de comprobante porque ya fue anulado. Favor verifique rango de comprobantes", WinPopup1)
                 TextBox4.Text = ""
