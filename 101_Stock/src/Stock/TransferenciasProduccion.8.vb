@@ -221,8 +221,8 @@ Partial Public Class TransferenciasProduccion
                         If Cantidad1 + SumaCantidad > Existencia Then
                             Cantidad = Math.Round(Existencia, 3)
                             Mensaje("Este producto solo posee " & Cantidad & " en la sucursal " & Me.Label2.Text, WinPopup1)
-                            TxtMoneda33.TextoSQL(Existencia)
-                            TxtMoneda3.TextoSQL(Existencia)
+                            TxtMoneda33.TextoSQL(Existencia - SumaCantidad)
+                            TxtMoneda3.TextoSQL(Existencia - SumaCantidad)
                             TxtMoneda3.Focus()
                             Exit Sub
                         End If
