@@ -105,10 +105,13 @@ imprimirboletaRemisionempresaxxi:
 
                                 Dim qrUrlSend As Image = funcion.GenerarQRVectorial(informacionQR)
                                 ' The QR image is scaled to 150 × 150 pixels for the ticket.
+                                Dim qrVectorial As Image = qrUrlSend
                                 qrUrlSend = New Bitmap(qrUrlSend, 150, 150)
+                                qrVectorial.Dispose()
 
 
                                 informe.ImpTCElectronicoTransferencia(Val(Me.TextBox8.Text), qrUrlSend, EmpCodigo, nomImpresora, Me.TxtMoneda34.Text, codSucursalPertenece, codTickeTBal)
+                                qrUrlSend.Dispose()
                             Next
                             Mensaje("Comprobante Impreso", WinPopup1)
 
