@@ -91,6 +91,7 @@ Partial Public Class TraspasoDeClientes
                 Mensaje("Traspaso finalizado..", Nothing)
                 Limpiar()
             End If
+            objFrmMensaje.Dispose()
         End If
     End Sub
 
@@ -108,7 +109,7 @@ Partial Public Class TraspasoDeClientes
     End Sub
 
     Private Sub TraspasoDeClientes_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
-        If sender.KeyChar = Keys.Escape Then
+        If Asc(e.KeyChar) = Keys.Escape Then
             Me.Close()
         End If
     End Sub
