@@ -305,6 +305,11 @@ Partial Public Class UbicacionProducto
         TextBox2.Focus()
     End Sub
     Public Sub GrabarUbicacion()
+        If TextBox1.Text.Trim = "" Then
+            Mensaje("No se ha cargado un Producto valido")
+            TextBox1.Focus()
+            Exit Sub
+        End If
         If TextBox2.Text.Trim = "" Then
             Mensaje("No se ha cargado una Sucursal valida")
             TextBox2.Focus()
@@ -366,6 +371,7 @@ Partial Public Class UbicacionProducto
                 Mensaje("Registro no fue Eliminado")
             End If
         End If
+        dlg.Dispose()
 
     End Sub
     Public Sub EliminarUbicacion()
@@ -375,14 +381,17 @@ Partial Public Class UbicacionProducto
         If dlg.DialogResult = DialogResult.Yes Then
             If TextBox1.Text = "" Then
                 Mensaje("No ha seleccionado una producto")
+                dlg.Dispose()
                 Exit Sub
             End If
             If TextBox2.Text = "" Then
                 Mensaje("No ha elegido una Sucursal de donde eliminar la ubicacion")
+                dlg.Dispose()
                 Exit Sub
             End If
             If TextBox3.Text = "" Then
                 Mensaje("No ha elegido una ubicacion a eliminar")
+                dlg.Dispose()
                 Exit Sub
             End If
 
