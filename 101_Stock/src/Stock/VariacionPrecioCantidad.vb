@@ -846,6 +846,12 @@ Partial Public Class VariacionPrecioCantidad
             Exit Sub
 
         End If
+        If TxtMoneda1.Text.Trim = "" Then
+            Dim Mensaje As String = "Ingrese un Precio"
+            Principal.Mensaje(Mensaje)
+            TxtMoneda1.Focus()
+            Exit Sub
+        End If
         If TxtMoneda4.Text = "" Then
             TxtMoneda4.Text = 0
         End If
