@@ -237,7 +237,9 @@ Public Class Vehiculos
         TextBox3.Tag = 0
         txtMarca.Text = ""
         txtModalidadTransporte.Text = "" : lblModalidadTransporte.Text = ""
+        txtModalidadTransporte.Tag = 0
         txtTipoVehiculo.Text = "" : lblTipoVehiculo.Text = ""
+        txtTipoVehiculo.Tag = 0
 
     End Sub
     Sub texto()
@@ -428,6 +430,7 @@ Public Class Vehiculos
                     Mensaje("Registro no fue Eliminado")
                 End If
             End If
+            frmConfirmacion.Dispose()
         End If
         cmdNuevo.Focus()
     End Sub
@@ -895,7 +898,7 @@ Public Class Vehiculos
                     ' Campo_numero_tablas carries the mode's internal code. That code becomes
                     ' txtModalidadTransporte.Tag, and the vehicle type box shows the type code
                     ' itself.
-                    MdBuscador.Buscar_Tabla("TIPOVEHICULO TV JOIN MODALIDADTRANSPORTE MT ON TV.CODMODALIDADTRANSPORTE = MT.CODMODALIDADTRANSPORTE", "TV.DESTIPOVEHICULO", "TV.CODTIPOVEHICULO", "TV.CODMODALIDADTRANSPORTE", "Buscar Tipo de Vehículo", "  1=1", "", "", "", "MT.DESMODALIDADTRANSPORTE", "Tipo de Transporte", "", "", "", "", "", "", "")
+                    MdBuscador.Buscar_Tabla("TIPOVEHICULO TV JOIN MODALIDADTRANSPORTE MT ON TV.CODMODALIDADTRANSPORTE = MT.CODMODALIDADTRANSPORTE", "TV.DESTIPOVEHICULO", "TV.CODTIPOVEHICULO", "TV.CODMODALIDADTRANSPORTE", "Buscar Tipo de Vehículo", "  1=1", "", "", "MT.DESMODALIDADTRANSPORTE", "Tipo de Transporte", "", "", "", "", "", "", "")
                     If MdBuscador.Campo_clave_tablas <> 0 Then
                         txtTipoVehiculo.Tag = MdBuscador.Campo_clave_tablas
                         txtTipoVehiculo.Text = MdBuscador.Campo_clave_tablas
