@@ -32,8 +32,8 @@ Partial Public Class Vehiculos
     ''' </summary>
     Dim DsMover As New DataSet
     ''' <summary>
-    ''' Colour names written to ElriVo.xml on closing. They are set only from the ColorChanged
-    ''' handlers.
+    ''' Colour names written to ElriVo.xml on closing. They are set after the settings load and
+    ''' from the ColorChanged handlers.
     ''' </summary>
     Dim Color1, Color2 As String
 
@@ -116,6 +116,8 @@ Partial Public Class Vehiculos
                 End If
             End If
         Next node
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
     End Sub
 
     ''' <summary>
@@ -262,6 +264,11 @@ Partial Public Class Vehiculos
         TextBox6.Text = ""
         Label4.Text = ""
         TextBox3.Tag = 0
+        txtTipo.Text = ""
+        txtMarca.Text = ""
+        TxtProveedor.Text = ""
+        TxtProveedor.Tag = Nothing
+        lblProveedor.Text = ""
 
     End Sub
     Sub texto()
@@ -456,6 +463,7 @@ Partial Public Class Vehiculos
         CargarDatos = True
         If cmdGrabar.Text = "&Grabar Mod." Then
             cmdGrabar.Text = "&Grabar"
+            AsignarDataBindsBuscar(CLng(Val(TextBox4.Text)))
         Else
             Limpiar()
             VerificarDatos()
@@ -480,6 +488,7 @@ Partial Public Class Vehiculos
                 Mensaje("Registro no fue Eliminado")
             End If
         End If
+        frms.Dispose()
     End Sub
 
     ''' <summary>
