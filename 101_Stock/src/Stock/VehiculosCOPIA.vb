@@ -92,7 +92,7 @@ Partial Public Class VehiculosCOPIA
 
     ''' <summary>
     ''' Reads ElriVo.xml from the assembly's folder. "Vehiculo" = "1" restores the maximized state,
-    ''' and the OrdenCompraColor keys set the corner colours. A missing file, a missing
+    ''' and the LineaColor keys set the corner colours. A missing file, a missing
     ''' configuration/Usuario element or an add entry without key throws and stops Load.
     ''' </summary>
     Sub Configuraciones()
@@ -125,10 +125,10 @@ Partial Public Class VehiculosCOPIA
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If elnode.Attributes.GetNamedItem("key").Value = "OrdenCompraColor1" Then
+                If elnode.Attributes.GetNamedItem("key").Value = "LineaColor1" Then
                     Me.TopLeftColor.Color = Color.FromName(elnode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If elnode.Attributes.GetNamedItem("key").Value = "OrdenCompraColor2" Then
+                If elnode.Attributes.GetNamedItem("key").Value = "LineaColor2" Then
                     Me.BottomRightColor.Color = Color.FromName(elnode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
@@ -306,7 +306,7 @@ Partial Public Class VehiculosCOPIA
         TxtModalidadTransporte.Text = ""
         LblModalidadTransporte.Text = ""
         TxtTipoTransporte.Tag = 0
-        LblModalidadTransporte.Tag = 0
+        TxtModalidadTransporte.Tag = 0
         TextBox7.Text = ""
         TextBox8.Text = ""
 
@@ -548,6 +548,7 @@ Partial Public Class VehiculosCOPIA
                     Mensaje("Registro no fue Eliminado")
                 End If
             End If
+            Confirmacion.Dispose()
         End If
     End Sub
 
