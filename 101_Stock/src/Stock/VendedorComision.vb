@@ -393,6 +393,7 @@ Partial Public Class VendedorComision
             End If
 
         End If
+        frm.Dispose()
 
     End Sub
 
@@ -815,17 +816,21 @@ Partial Public Class VendedorComision
         GrabarVendedorComision()
     End Sub
     Public Sub GrabarVendedorComision()
-        If TxtMoneda2.Text.Trim = "" Then
+        If TxtMoneda1.Text.Trim = "" Then
             Mensaje("No se ha cargado un Porcentaje Descuento Desde")
+            TxtMoneda1.Focus()
+        ElseIf TxtMoneda2.Text.Trim = "" Then
+            Mensaje("No se ha cargado un Porcentaje Descuento Hasta")
             TxtMoneda2.Focus()
         Else
             If TxtMoneda3.Text.Trim = "" Then
-                Mensaje("No se ha cargado un Porcentaje Descuento Hasta")
+                Mensaje("No se ha cargado un Porcentaje Comisión")
                 TxtMoneda3.Focus()
             Else
-                ' Only wholesale is set here. A retail choice keeps the 2 already stored in
-                ' tipoprecio by RadioButton2_Click.
+                ' The price type is taken from the checked radio, since Limpiar may have reset
+                ' tipoprecio to 1 while retail is still checked.
                 If RadioButton1.Checked Then tipoprecio = 1
+                If RadioButton2.Checked Then tipoprecio = 2
 
                 ' Whether the range already exists decides between an update and an insert. The
                 ' amounts are passed as TxtMonedaBase values, not the Text shown in the boxes.
@@ -872,14 +877,18 @@ Partial Public Class VendedorComision
             ' An empty TxtMoneda1 means no grid row was picked since the last clear.
             If TxtMoneda1.Text = "" Then
                 Mensaje("No ha seleccionado una comisión a eliminar")
+                frm.Dispose()
                 Exit Sub
             End If
             ' The range is found by salesperson, price type and the Desde and Hasta values copied
             ' from the picked grid row.
             If sentPrecioVenta.EliminarVendedorComision(Me.TextBox1.Tag, tipoprecio, TxtMoneda1.Text, TxtMoneda2.Text, EmpCodigo) = True Then
+                Dim pos As Integer = Me.BindingContext.Item(ds, "Table").Position
                 Limpiar()
                 CargarDatos = True
                 VerificarDatos()
+                Me.BindingContext.Item(ds, "Table").Position = pos
+                AsignarDataBinds(ds)
                 Mensaje("Registro Eliminado")
                 CargarGrilla()
             Else
