@@ -14,7 +14,7 @@ Partial Public Class VentaUnif2022
     Private Sub TextBox3_Validated(sender As Object, e As EventArgs) Handles TxtTipoComprobante.Validated
         Dim existeCPM As Short = 0
         If PCElectronico = True Then
-            If TxtTipoComprobante.Text.Length > 0 Then
+            If TxtTipoComprobante.Text.Trim.Length > 0 Then
                 If TxtTipoComprobante.Text.Trim.Substring(0, 1) <> "F" Then
                     TxtTipoComprobante.Text = "F" & TxtTipoComprobante.Text
                 End If
@@ -88,13 +88,21 @@ Partial Public Class VentaUnif2022
                     End While
 
                 Catch ex As Exception
-
+                    Throw
                 Finally
                     dr.Close()
 
                 End Try
             Catch ex As Exception
-
+                Mensaje(ex.Message)
+                TxtTipoComprobante.Tag = 0
+                TxtTipoComprobante.Text = ""
+                LblTipoComprobante.Text = ""
+                numero = ""
+                nomImpresora = ""
+                TxtNumVenta.Text = ""
+                TxtTipoComprobante.Focus()
+                Exit Sub
             End Try
 
 
@@ -161,12 +169,12 @@ Partial Public Class VentaUnif2022
                     TxtTipoComprobante.Focus()
                     Exit Sub
                 End If
-                If SucursalTimbrado <> TxtNumVenta.Text.Trim.Substring(0, 3) Then
+                If SucursalTimbrado <> vb.Left(TxtNumVenta.Text.Trim, 3) Then
                     Mensaje("El número de sucursal de la factura no corresponde a su sucursal")
                     TxtNumVenta.Focus()
                     Exit Sub
                 End If
-                If PuntoExpedicion <> TxtNumVenta.Text.Trim.Substring(3, 3) Then
+                If PuntoExpedicion <> vb.Mid(TxtNumVenta.Text.Trim, 4, 3) Then
                     Mensaje("El punto de expedición de la factura no corresponde a su máquina")
                     TxtNumVenta.Focus()
                     Exit Sub
@@ -181,7 +189,7 @@ Partial Public Class VentaUnif2022
                     If cod = 0 Then ' Comprueba si existe la numeración en la Base en caso de no existir continua con la carga,caso contrario avisa que ya existe
 
 
-                        If numero < Val(rango1) Or numero > Val(rango2) Then
+                        If Val(vb.Mid(TxtNumVenta.Text.Trim, 7)) < Val(rango1) Or Val(vb.Mid(TxtNumVenta.Text.Trim, 7)) > Val(rango2) Then
                             Mensaje("Numero fuera del rango para el tipo de comprobante " & numcompro & " en la Maquina " & IpMaquina2 & " !!!")
                             TxtTipoComprobante.Tag = 0
                             TxtTipoComprobante.Text = ""
@@ -401,7 +409,10 @@ Partial Public Class VentaUnif2022
             TextBox16.DataBindings.Add(New Binding("Tag", dt, "MONEDA2"))
 
         Catch ex As Exception
-
+            TxtCotizacion1.Text = ""
+            TxtCotizacion2.Text = ""
+            Mensaje(ex.Message)
+            Return False
         Finally
 
         End Try
