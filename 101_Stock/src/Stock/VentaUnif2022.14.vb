@@ -192,7 +192,7 @@ Partial Public Class VentaUnif2022
             ' For taxed sales the VAT is recomputed as the 10% included in the taxed total net of
             ' discount, e.g. (110000 - 0) - 110000 / 1.1 = 10000. The tag and the final text of
             ' TxtTotalIva get this amount, not ivaf.
-            iva = sentfuncion.Ajuste((totgra - descuento) - (totgra - descuento) / 1.1, canDecimales)
+            iva = sentfuncion.Ajuste((totgra - descuentogra) - (totgra - descuentogra) / 1.1, canDecimales)
         End If
         subtotgra = iva
         ' Turns the culture text of the amount into a dot-decimal string, e.g. "1234,5" becomes
@@ -294,12 +294,14 @@ Partial Public Class VentaUnif2022
                             ' Setting l to 5 makes the loop stop after this pass, so no looser
                             ' pass runs.
                             l = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i).Item("codtipocliente") = tipocliente And detPrecio.Rows(i).Item("codmoneda") = TxtMonedaPrincipal.Tag Then
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             sigprioridad = CDec(txtPrecio.Text)
                             l = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i).Item("codtipocliente") = tipocliente And detPrecio.Rows(i).Item("codmoneda") = TextBox15.Tag Then
@@ -310,6 +312,7 @@ Partial Public Class VentaUnif2022
                             txtPrecio.Text = sentfuncion.Ajuste((precioventa * moni) / cotizacion, canDecimales)
                             sigprioridad = CDec(txtPrecio.Text)
                             l = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i).Item("codtipocliente") = tipocliente And detPrecio.Rows(i).Item("codmoneda") = TextBox16.Tag Then
@@ -318,6 +321,7 @@ Partial Public Class VentaUnif2022
                             txtPrecio.Text = sentfuncion.Ajuste((precioventa * moni) / cotizacion, canDecimales)
                             sigprioridad = CDec(txtPrecio.Text)
                             l = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(i).Item("codtipocliente") = tipocliente Then
