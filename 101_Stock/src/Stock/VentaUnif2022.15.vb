@@ -7,6 +7,13 @@ Partial Public Class VentaUnif2022
     Private Sub TextBox9_Validated(sender As Object, e As EventArgs) Handles TxtProducto.Validated, TextBox20.Validated
         If TxtProducto.Text <> "" Then
             Dim CodProducto As Long = Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TxtProducto.Text, EmpCodigo, True)
+            ' A barcode that matches no product yields code 0 here.
+            If CodProducto = 0 Then
+                LimpiarDetalle()
+                Mensaje("El codigo de producto no existe")
+                TxtProducto.Focus()
+                Exit Sub
+            End If
 
 
             If VentaAnticipo = True Then
@@ -33,15 +40,6 @@ Partial Public Class VentaUnif2022
                 TxtProducto.Focus()
                 Exit Sub
             End If
-
-            ' A barcode that matches no product yields code 0 here.
-            If CodProducto = 0 Then
-                LimpiarDetalle()
-                Mensaje("El codigo de producto no existe")
-                TxtProducto.Focus()
-                Exit Sub
-            End If
-
 
             ' Rubro, line and users are looked up by their fixed number or name, so renaming them
             ' in the tables changes who passes below.
@@ -143,6 +141,7 @@ Partial Public Class VentaUnif2022
                 TxtProducto.Tag = 0
                 TxtProducto.Text = ""
                 TxtProducto.Focus()
+                Exit Sub
             End If
 
             DecimalCotizacionProducto() : TxtMoneda18.TextoSQL(TxtMoneda18.Text) : TxtMoneda19.TextoSQL(TxtMoneda19.Text) : TxtMoneda20.TextoSQL(TxtMoneda20.Text) : TxtMoneda21.TextoSQL(TxtMoneda21.Text) : TxtMoneda30.TextoSQL(TxtMoneda30.Text)
