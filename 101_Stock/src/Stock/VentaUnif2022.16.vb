@@ -205,7 +205,7 @@ Partial Public Class VentaUnif2022
         End If
 
         somacuota = CDec(TxtMoneda14.Text)
-        totalcobranza = CDec(TxtTotalFactura.Text)
+        totalcobranza = CDec(TxtTotalFactura.Text) - CDec(TxtTotalAnticipo.Text)
         If somacuota <> totalcobranza Then
             Mensaje("la suma de los importes no coinciden con el total de la factura")
             CargarFormaPago = 2
@@ -408,7 +408,7 @@ Partial Public Class VentaUnif2022
         Me.TxtMoneda14.TextoSQL(TxtMoneda14.Text)
         ' totaliza
         sumacuota = CDec(TxtMoneda14.Text)
-        totalcobranza = CDec(TxtTotalFactura.Text)
+        totalcobranza = CDec(TxtTotalFactura.Text) - CDec(TxtTotalAnticipo.Text)
         If sumacuota <> totalcobranza Then
             Mensaje("la suma de los importes no coinciden con el total de la factura")
             NumericUpDown1.Focus()
@@ -567,7 +567,7 @@ Partial Public Class VentaUnif2022
                 TxtTipoventa.Text = 1
             End If
         Else
-            If CmdGrabar.Text = "&Grabar" And CmdGrabar.Text = "&GrabarMod." Then
+            If CmdGrabar.Text = "&Grabar" Or CmdGrabar.Text = "&GrabarMod." Then
                 If DetVentas.Rows.Count > 0 Then Mensaje("Solo puede definir antes de cargar el detalle...")
             End If
         End If
@@ -581,7 +581,7 @@ Partial Public Class VentaUnif2022
                 TxtTipoventa.Text = 0
             End If
         Else
-            If CmdGrabar.Text = "&Grabar" And CmdGrabar.Text = "&GrabarMod." Then
+            If CmdGrabar.Text = "&Grabar" Or CmdGrabar.Text = "&GrabarMod." Then
                 If DetVentas.Rows.Count > 0 Then Mensaje("Solo puede definir antes de cargar el detalle...")
             End If
         End If
