@@ -109,6 +109,7 @@ Partial Public Class VentaUnif2022
         End If
 
         dr = sentVentas.Producto_Sucursal(Val(Me.TxtProducto.Tag), SucCodigo)
+        Try
 
 
         cantidad_solicitada = Me.TxtCantidad.Text
@@ -173,6 +174,9 @@ Partial Public Class VentaUnif2022
             Me.TxtCantidad.Focus()
 
         End If
+        Finally
+            dr.Close()
+        End Try
 
     End Sub
 
@@ -357,6 +361,7 @@ Partial Public Class VentaUnif2022
         Resultado = Path
         Report = New CrystalDecisions.CrystalReports.Engine.ReportDocument
 
+        Try
         Report.Load(Resultado)
         ' The dataset schema is expected beside the application, in the same folder as the report
         ' path.
@@ -366,6 +371,10 @@ Partial Public Class VentaUnif2022
         Report.PrintOptions.PrinterName = nomImpresora
         ' Prints one copy, not collated. Start and end pages of 0 print every page.
         Report.PrintToPrinter(1, False, 0, 0)
+        Finally
+            Report.Close()
+            Report.Dispose()
+        End Try
 
     End Sub
 #End Region
