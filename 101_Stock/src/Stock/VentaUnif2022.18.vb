@@ -45,6 +45,7 @@ Partial Public Class VentaUnif2022
                             ' Setting prioridad to 5 makes the increment below reach 6, so the Do
                             ' loop ends once the current pass over the rows finishes.
                             prioridad = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(fila).Item("codtipocliente") = tipocliente And detPrecio.Rows(fila).Item("codmoneda") = TxtMonedaPrincipal.Tag Then
@@ -52,6 +53,7 @@ Partial Public Class VentaUnif2022
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             cotizacioncliente = txtPrecio.Text
                             prioridad = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(fila).Item("codtipocliente") = tipocliente And detPrecio.Rows(fila).Item("codmoneda") = TextBox15.Tag Then
@@ -64,6 +66,7 @@ Partial Public Class VentaUnif2022
                             txtPrecio.Text = sentfuncion.Ajuste(precio * paridad2 / paridad, canDecimales)
                             cotizacioncliente = txtPrecio.Text
                             prioridad = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(fila).Item("codtipocliente") = tipocliente And detPrecio.Rows(fila).Item("codmoneda") = TextBox16.Tag Then
@@ -72,6 +75,7 @@ Partial Public Class VentaUnif2022
                             txtPrecio.Text = sentfuncion.Ajuste(precio * paridad2 / paridad, canDecimales)
                             cotizacioncliente = txtPrecio.Text
                             prioridad = 5
+                            Exit For
                         End If
 
                     Case 5
@@ -81,6 +85,7 @@ Partial Public Class VentaUnif2022
                             txtPrecio.Text = sentfuncion.Ajuste(precio * paridad2 / paridad, canDecimales)
                             cotizacioncliente = txtPrecio.Text
                             prioridad = 5
+                            Exit For
                         End If
                 End Select
             Next
@@ -358,6 +363,7 @@ Partial Public Class VentaUnif2022
                 DgCuotas.DataSource = Nothing
             End If
         Catch ex As Exception
+            Mensaje(ex.Message)
         Finally
         End Try
     End Sub
