@@ -215,7 +215,7 @@ Partial Public Class VentaUnif2022
                     If sentfuncion.Validar_Tabla("ESTADOCLIENTE", "CLIENTES", "CODCLIENTE", Me.TxtCliente.Tag, CStr(EmpCodigo), True) = 0 Then
 
                         CargarDatos = True
-                        If VentaAnticipo = False Then
+                        If VentaAnticipo = False And VentaConAnticipo = 1 Then
                             'Llenando el DataGridan
                             CargarDetalleVentaDT()
                             'Inhabilitando el Precio'
