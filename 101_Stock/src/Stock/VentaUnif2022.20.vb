@@ -385,6 +385,7 @@ Partial Public Class VentaUnif2022
             TxtCondicionVenta.Tag = sentfuncion.Validar_Tabla("CODCONDICION", "CONDICIONPAGO", "NUMCONDICION", TxtCondicionVenta.Text, Principal.EmpCodigo, True)
             If TxtCondicionVenta.Tag = 0 Then
                 Mensaje("Codigo no existe...Verifique!!!")
+                TxtCondicionVenta.Focus()
             Else
                 ModalidadProducto = sentfuncion.Descripcion_Tabla("MODALIDADPAGO", "CONDICIONPAGO", "CODCONDICION", CStr(TxtCondicionVenta.Tag), Principal.EmpCodigo, True)
                 ' The condition's MODALIDADPAGO must equal the form's ModalidadPago.
