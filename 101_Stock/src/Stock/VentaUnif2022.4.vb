@@ -55,10 +55,9 @@ Namespace stock
             Select Case CALCIVA
                 Case 1
 
-                    ' Only a taxable amount above zero picks the taxable rates. The exempt/taxed
-                    ' split further down tests for exactly zero, so a negative taxable amount is
-                    ' computed as taxed but with the exempt rates.
-                    If CDbl(TxtDetalleGravada.Text) > 0 Then
+                    ' Any nonzero taxable amount picks the taxable rates, matching the exempt/taxed
+                    ' split further down, which tests for exactly zero.
+                    If CDbl(TxtDetalleGravada.Text) <> 0 Then
                         ImpInter = CoefGravada
                         PorIva = PorIvaGravada
                     Else
@@ -88,10 +87,8 @@ Namespace stock
             Descuento = sentfuncion.Ajuste(Descuento, canDecimales)
 
             If CDbl(TxtDetalleGravada.Text) = 0 Then
-                ' Math.Round without a mode rounds halves to even and to whole units, whatever
-                ' canDecimales is. So 2 x 1.25 = 2.5 gives 2, and 3 x 12.5 = 37.5 gives 38. The
-                ' amount is before discount.
-                DetalleExenta = System.Math.Round(CANTIDAD * PRECIOVENTABRUTO, 0)
+                ' The amount is adjusted to canDecimales decimals and is before discount.
+                DetalleExenta = sentfuncion.Ajuste(CANTIDAD * PRECIOVENTABRUTO, canDecimales)
                 DetalleGravada = 0
                 Iva = 0
                 If PrecioVentaNeto = 0 Then
@@ -99,7 +96,7 @@ Namespace stock
                 End If
             Else
                 DetalleExenta = 0
-                DetalleGravada = System.Math.Round(CANTIDAD * PRECIOVENTABRUTO, 0)
+                DetalleGravada = sentfuncion.Ajuste(CANTIDAD * PRECIOVENTABRUTO, canDecimales)
 
                 If PrecioVentaNeto = 0 Then
                     ' This uses the unrounded unit discount, while the exempt branch subtracts the
@@ -265,15 +262,14 @@ Namespace stock
             Select Case CALCIVA
                 Case 1 ' Calcular iva es 1
 
-                    ' A client for which this lookup returns 1 gets CoefIva and PorIva of 0. A
-                    ' taxed line then divides by zero and throws DivideByZeroException, while an
-                    ' exempt line passes.
+                    ' A client for which this lookup returns 1 gets CoefIva and PorIva of 0, which
+                    ' makes the line exempt below.
                     If sentfuncion.Validar_Tabla("CLIENTEEXENTO", "CLIENTES", "CODCLIENTE", TxtCliente.Tag, EmpCodigo, True) = 1 Then
                         CoefIva = 0
                         PorIva = 0
                     Else
 
-                        ' Unlike MakeDataSet, this tests for exactly zero, so a negative taxable
+                        ' Like MakeDataSet, this tests for exactly zero, so a negative taxable
                         ' amount takes the taxable rates.
                         If CDbl(TxtDetalleGravada.Text) = 0 Then
                             CoefIva = CoefExenta
@@ -324,7 +320,7 @@ Namespace stock
             ' includes tax. For example, price 1210 at 10% gives 1089 per unit, and times 2 gives
             ' 2178.
             BaseNeta = precioSinImp * Cantidad
-            If CDbl(TxtDetalleGravada.Text) = 0 Then
+            If CDbl(TxtDetalleGravada.Text) = 0 OrElse CoefIva = 0 Then
                 DetalleExenta = Base
                 DetalleExentaNeta = BaseNeta
                 DetalleGravada = 0
