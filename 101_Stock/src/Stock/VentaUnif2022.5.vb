@@ -102,9 +102,9 @@ Partial Public Class VentaUnif2022
 
         TotalNeto = PrecioVentaNeto * Cantidad
         'Ahora vamos a sacar precio exento y precio gravado
-        If CDbl(TxtDetalleGravada.Text) = 0 Then
-            ' A zero taxed amount makes the whole line exempt: the gross goes to exenta, the
-            ' discounted total to ExentaNeta, and VAT is 0.
+        If CDbl(TxtDetalleGravada.Text) = 0 OrElse CoefIva = 0 Then
+            ' A zero taxed amount or a zero coefficient makes the whole line exempt: the gross
+            ' goes to exenta, the discounted total to ExentaNeta, and VAT is 0.
             DetalleExenta = Descuento
             DetalleExentaNeta = TotalNeto
             DetalleGravada = 0
@@ -125,7 +125,7 @@ Partial Public Class VentaUnif2022
                     ' average cost divided, at 5 decimals. UltimoCosto and ultimocosto are the
                     ' same field, since VB names ignore case.
                     If sentfuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) Then
-                        PrecioVentaNeto = sentfuncion.Ajuste(PrecioVentaNeto / CoefIva, 5)
+                        PrecioVentaNeto = sentfuncion.Ajuste(PrecioVentaNeto, 5)
                         UltimoCosto = sentfuncion.Ajuste(UltimoCosto / CoefIva, 5)
                         CostoPromedio = sentfuncion.Ajuste(CostoPromedio / CoefIva, 5)
                     End If
@@ -376,7 +376,7 @@ Partial Public Class VentaUnif2022
             BaseGravadaIva = CoefVar7 + CoefVar9
 
         Else
-            Valor_DetalleExenta = ValorIva_DescuentoTotal1 + PrecioNetoIva
+            Valor_DetalleExenta = ValorIva_DescuentoTotal1 + PrecioDescuentoTotal1
             ' For an exempt line the net total is stored as ExentaNeta, and the taxed amounts stay
             ' 0.
             DetalleExenta = ValorIva_DescuentoTotal1
