@@ -145,8 +145,8 @@ Partial Public Class VentaUnif2022 : Inherits System.Windows.Forms.Form
             ImporteNeto = Base5 + Base10
 
         Else
-            ' Adds back one unit's discount amount to the exempt total.
-            DetalleExenta = ImporteExenta + Importedescuento
+            ' Adds back the discount amount for every unit to the exempt total.
+            DetalleExenta = ImporteExenta + (Importedescuento * cantprod)
             ExentaNeta = ImporteExenta
 
         End If
@@ -433,7 +433,7 @@ Partial Public Class VentaUnif2022 : Inherits System.Windows.Forms.Form
                 gravadaBase = Base5 + Base10
 
             Else
-                exentaBrutoneto = exentaImporte + Importedescuento
+                exentaBrutoneto = exentaImporte + (Importedescuento * cantidad)
                 exentaNeta = exentaImporte
             End If
 
@@ -482,6 +482,25 @@ Partial Public Class VentaUnif2022 : Inherits System.Windows.Forms.Form
             subTxtPrecioVentaBrutoNeto2.TxtMonedaDecimales = CType(canDecimales, String)
             subTxtPrecioVentaBrutoNeto2.TextoSQL(CType(Pventalista, String))
 
+            ' Cost plus its own VAT rate, e.g. 8000 at 10% gives 8800.
+            Miultimo_Costo = costopromedio + ((costopromedio * Tipoiva) / 100)
+            Miultimo_Costo = sentfuncion.Ajuste(Miultimo_Costo, canDecimales)
+            ' A price below that cost asks through Mensajecosto; "NO" or an empty answer leaves at
+            ' once, so later rows, MakeDataStyleConColor and the offer message are all skipped.
+            If preciobrutociva < Miultimo_Costo Then
+
+                Mensajecosto()
+
+                If Me.sino = "NO" Or Me.sino = "" Then
+                    TxtProductoDescripcion.Text = ""
+                    TxtCantidad.Text = ""
+                    TxtProducto.Focus()
+                    Exit Sub
+
+
+                End If
+            End If
+
 
             ' Storing porcen here makes the next run treat this row as discounted and start from
             ' its list price.
@@ -506,25 +525,6 @@ Partial Public Class VentaUnif2022 : Inherits System.Windows.Forms.Form
             Me.detVentas.Rows(i)("precioventaneto") = Precio_Neto
 
             Me.detVentas.Rows(i)("iva") = TotalIva
-
-            ' Cost plus its own VAT rate, e.g. 8000 at 10% gives 8800.
-            Miultimo_Costo = costopromedio + ((costopromedio * Tipoiva) / 100)
-            Miultimo_Costo = sentfuncion.Ajuste(Miultimo_Costo, canDecimales)
-            ' A price below that cost asks through Mensajecosto; "NO" or an empty answer leaves at
-            ' once, so later rows, MakeDataStyleConColor and the offer message are all skipped.
-            If preciobrutociva < Miultimo_Costo Then
-
-                Mensajecosto()
-
-                If Me.sino = "NO" Or Me.sino = "" Then
-                    TxtProductoDescripcion.Text = ""
-                    TxtCantidad.Text = ""
-                    TxtProducto.Focus()
-                    Exit Sub
-
-
-                End If
-            End If
 
             MakeTotales2022()
 
