@@ -122,7 +122,7 @@ Partial Public Class VentaUnif2022
             TxtSubTotalExenta.Text = kexentaneto
             TxtTotal.Text = kexentaneto + kgravada + kdescuento + kiva
             TxtTotalAnticipo.Text = kanticipos
-            TxtTotalFactura.Text = kexentaneto + ksubtotal + kiva - kdescuento
+            TxtTotalFactura.Text = kexentaneto + ksubtotal + kiva - descuentogra
         End If
 
         ' Each total is rounded away from zero to its own control's decimals, so 2.5 with no
