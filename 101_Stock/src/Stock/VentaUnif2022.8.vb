@@ -13,6 +13,7 @@ Partial Public Class VentaUnif2022
     Sub AgregarDetalle()
         If TxtProducto.Text = "" Then
             Mensaje("El codigo ingresado no existe")
+            TxtFocus.Text = "nolimpia"
             TxtProducto.Focus()
             Exit Sub
         End If
@@ -64,6 +65,7 @@ Partial Public Class VentaUnif2022
                 ' allowed.
                 If (totalfactura + ExBruta + GravadaBruta) > tpresupuesto Then
                     Mensaje("El monto de la factura no puede ser mayor que los presupuestos")
+                    TxtFocus.Text = "nolimpia"
                     TxtProducto.Focus()
                     Exit Sub
                 End If
@@ -71,6 +73,7 @@ Partial Public Class VentaUnif2022
                 ' New lines add their full amounts on top of the current invoice total.
                 If (totalfactura + ExBruta + GravadaBruta) > tpresupuesto Then
                     Mensaje("El monto de la factura no puede ser mayor que los presupuestos")
+                    TxtFocus.Text = "nolimpia"
                     TxtProducto.Focus()
                     Exit Sub
                 End If
@@ -84,6 +87,7 @@ Partial Public Class VentaUnif2022
             ' valida que la cantidad ingresada sea menor o igual a la del presupuesto
             If TxtCantidad.Text.Trim > sentfuncion.ExistenPendientesPorProducto(TxtCodPresupuesto.Tag, TxtProducto.Tag) Then
                 Mensaje("La cantidad cargada supera a la cantidad presupuestada.")
+                TxtFocus.Text = "nolimpia"
                 TxtCantidad.Focus()
                 Exit Sub
             End If
