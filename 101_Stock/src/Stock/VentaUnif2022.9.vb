@@ -136,6 +136,7 @@ Partial Public Class VentaUnif2022
                         For renglon = 1 To hay
                             dr = sentVentas.Producto_Sucursal(detVentas.Rows(renglon - 1)("codproducto"), TxtSucursal.Tag)
                             cantidadrenglon = detVentas.Rows(renglon - 1)("cantidad")
+                            exx = 0
 
                             While dr.Read
                                 exx = dr("cantidad")
@@ -299,7 +300,7 @@ Partial Public Class VentaUnif2022
                     'En esta Fracción Solicita una Clave para Autorizar la Operación
                     If CmdGrabar.Text = "&Grabar" Then
                         UsuarioVenta = 0
-                        Dim FrmAccesoAutorizado As New AccesoAutorizado
+                        Using FrmAccesoAutorizado As New AccesoAutorizado
                         FrmAccesoAutorizado.ShowDialog()
                         If FrmAccesoAutorizado.Tag = True Then ' detecta exito
                             Principal.ModuloCodigo = "Ventas"
@@ -388,6 +389,7 @@ Partial Public Class VentaUnif2022
                             MsgBox("Acceso Denegado... Usted no puede grabar este comprobante!!!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Control de Acceso")
                             Exit Sub
                         End If
+                        End Using
                     End If
 
                     CheckBox1.Enabled = True
