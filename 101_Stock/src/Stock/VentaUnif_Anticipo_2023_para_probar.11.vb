@@ -30,6 +30,9 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         If Not Decimal.TryParse(cotizacionPrecio, NumberStyles.Number, CultureInfo.InvariantCulture, valorCotizacion) Then
             Exit Sub
         End If
+        If valorCotizacion = 0 Then
+            valorCotizacion = 1
+        End If
         If Not Decimal.TryParse(Precio, NumberStyles.Number, CultureInfo.InvariantCulture, valorPrecio) Then
             Exit Sub
         End If
