@@ -78,12 +78,20 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
                                 End If
                             End If
                         End While
-                    Catch
+                    Catch ex As Exception
+                        Mensaje(ex.Message)
+                        numero = ""
+                        nomImpresora = ""
+                        TxtNumVenta.Text = ""
                     Finally
                         dr.Close()
                     End Try
 
-                Catch
+                Catch ex As Exception
+                    Mensaje(ex.Message)
+                    numero = ""
+                    nomImpresora = ""
+                    TxtNumVenta.Text = ""
                 End Try
                 If TxtNumVenta.Text = "" Then
                     Mensaje("Ingrese un número para la facturación")
@@ -338,6 +346,8 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
             TextBox16.DataBindings.Add(New Binding("Tag", da, "MONEDA2"))
 
         Catch ex As Exception
+            TxtCotizacion1.Text = ""
+            TxtCotizacion2.Text = ""
         Finally
 
         End Try
