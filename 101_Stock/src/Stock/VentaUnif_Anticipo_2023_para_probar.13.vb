@@ -369,12 +369,14 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
                             txtPrecio.Text = detPrecio.Rows(ContLoopDetPrecio)("precioventa")
                             PrecioVentaEsc = txtPrecio.Text
                             x = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(ContLoopDetPrecio)("codtipocliente") = tipocliente And detPrecio.Rows(ContLoopDetPrecio)("codmoneda") = TxtMonedaPrincipal.Tag Then
                             txtPrecio.Text = detPrecio.Rows(ContLoopDetPrecio)("precioventa")
                             PrecioVentaEsc = txtPrecio.Text
                             x = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(ContLoopDetPrecio)("codtipocliente") = tipocliente And detPrecio.Rows(ContLoopDetPrecio)("codmoneda") = TextBox15.Tag Then
@@ -386,6 +388,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
                             txtPrecio.Text = sentfuncion.Ajuste(((PrecioVentaMeC * CotPYG) / CotUS), canDecimales)
                             PrecioVentaEsc = txtPrecio.Text
                             x = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(ContLoopDetPrecio)("codtipocliente") = tipocliente And detPrecio.Rows(ContLoopDetPrecio)("codmoneda") = TextBox16.Tag Then
@@ -394,6 +397,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
                             txtPrecio.Text = sentfuncion.Ajuste(((PrecioVentaMeC * CotPYG) / CotUS), canDecimales)
                             PrecioVentaEsc = txtPrecio.Text
                             x = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(ContLoopDetPrecio)("codtipocliente") = tipocliente Then
