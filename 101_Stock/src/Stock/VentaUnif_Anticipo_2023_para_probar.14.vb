@@ -147,7 +147,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
                             porcentajeIva = CDec(TxtMoneda22.Text)
                             porcIva = CDec(TxtMoneda22.Text)
                         End If
-                        If sentfuncion.Validar_Tabla("CLIENTEEXENTO", "CLIENTES", "CODCLIENTE", CStr(TxtCliente.Tag), CStr(Principal.EmpCodigo), True) = 1 Then porcentajeIva = 0
+                        If sentfuncion.Validar_Tabla("CLIENTEEXENTO", "CLIENTES", "CODCLIENTE", CStr(TxtCliente.Tag), CStr(Principal.EmpCodigo), True) = 1 Then porcentajeIva = 0 : porcIva = 0
                         ' Example: a base of 10000 at 10% gives 11000, rounded by Ajuste to
                         ' canDecimales.
                         precioConIva = precioBase + precioBase * porcentajeIva / 100
@@ -283,6 +283,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
                     If precio <> precioventalista Then precioventalista = CDec(TxtProductoPrecio.Text)
                 End If
 
+                precio = CDec(TxtProductoPrecio.Text)
                 preciofinal = CDbl(TxtProductoPrecio.Text) - CDbl(TxtProductoPrecio.Text) * CDbl(TxtDescuento.Text) / 100
                 preciofinal = Math.Round(preciofinal, canDecimales)
                 ' The floor is the cost including tax (ultimocostociva). An empty answer from
@@ -340,7 +341,9 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         ' "agregarcuotas()", so the second If runs in the same call and clears the entry fields
         ' for the next cuota.
         If Textfocus2.Text = "linea" Then
+            Dim cuotaValida As Boolean = TxtMoneda13.Text.Length > 0 AndAlso TextBox25.Text.Length > 0 AndAlso TxtMoneda16.Text.Length > 0
             AgregarNuevaCuota()
+            If Not cuotaValida Then Exit Sub
             Textfocus2.Text = "agregarcuotas()"
             Textfocus2.Focus()
         End If
@@ -442,7 +445,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
     End Sub
 
     Private Sub AgregarNuevaCuota()
-        ' Both an amount and a due date are required before the row is saved, the grid is rebound
+        ' An amount, a due date and a cuota number are required before the row is saved, the grid is rebound
         ' and the totals are recomputed.
         If TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
@@ -451,6 +454,9 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
             If TextBox25.Text.Length = 0 Then
                 Mensaje("Ingrese Fecha de Vencimiento")
                 TextBox25.Focus()
+            ElseIf TxtMoneda16.Text.Length = 0 Then
+                Mensaje("Ingrese número de Cuota")
+                TxtMoneda16.Focus()
             Else
                 MakeDataSetCobranza()
                 MakeDataStyleCobranza()
