@@ -646,6 +646,8 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
 
                 Me.TextBox22.Focus()
 
+                Exit Sub
+
             End If
 
             If Me.NumericUpDown1.Value < 0 Then
@@ -986,7 +988,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         Else
 
 
-            If CmdGrabar.Text = "&Grabar" And CmdGrabar.Text = "&GrabarMod." Then
+            If CmdGrabar.Text = "&Grabar" Or CmdGrabar.Text = "&GrabarMod." Then
 
                 If Me.detVentas.Rows.Count > 0 Then
 
@@ -1018,7 +1020,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         Else
 
 
-            If CmdGrabar.Text = "&Grabar" And CmdGrabar.Text = "&GrabarMod." Then
+            If CmdGrabar.Text = "&Grabar" Or CmdGrabar.Text = "&GrabarMod." Then
 
                 If Me.detVentas.Rows.Count > 0 Then
 
@@ -1094,6 +1096,8 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
 
             Catch
 
+                Mensaje("No se pudo leer la configuración de ventas")
+
             Finally
 
                 dr.Close()
@@ -1101,6 +1105,8 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
             End Try
 
         Catch
+
+            Mensaje("No se pudo leer la configuración de ventas")
 
         End Try
 
