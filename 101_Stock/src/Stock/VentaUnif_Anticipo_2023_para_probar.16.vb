@@ -76,6 +76,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
 
             Mensaje("Verifique la cantidad debe ser mayor a 0 ")
             Me.TxtCantidad.Focus()
+            Me.dr.Close()
 
             Exit Sub
         End If
@@ -353,6 +354,8 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         oRep.PrintOptions.PrinterName = nomImpresora
         ' Prints one copy, uncollated. Start and end page 0 print every page.
         oRep.PrintToPrinter(1, False, 0, 0)
+        oRep.Close()
+        oRep.Dispose()
 
     End Sub
     Private Sub txtdescuento_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtDescuento.Validated
@@ -539,10 +542,10 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         ' the client type, the main currency and the TextBox14 priority. Pass 2 needs the client
         ' type and the main currency. Passes 3 and 4 need the client type and the TextBox15 or
         ' TextBox16 currency. Pass 5 needs only the client type.
+        Precio = 0
         For pass = 1 To 5
             For fila = 0 To detPrecio.Rows.Count - 1
 
-                Precio = 0
                 codmoneda = detPrecio.Rows(fila).Item("codmoneda")
 
                 Call DecimalPrecio(codmoneda)
@@ -560,9 +563,10 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
 
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             Precio = txtPrecio.Text
-                            ' Setting pass to 5 ends the outer loop once the current scan of rows
-                            ' finishes, so no looser pass runs after a match.
+                            ' Setting pass to 5 and leaving the current scan of rows ends the
+                            ' outer loop, so no looser pass runs after a match.
                             pass = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(fila).Item("codtipocliente") = tipocliente And detPrecio.Rows(fila).Item("codmoneda") = TxtMonedaPrincipal.Tag Then
@@ -572,6 +576,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
 
                             Precio = txtPrecio.Text
                             pass = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(fila).Item("codtipocliente") = tipocliente And detPrecio.Rows(fila).Item("codmoneda") = TextBox15.Tag Then
@@ -589,6 +594,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
 
 
                             pass = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(fila).Item("codtipocliente") = tipocliente And detPrecio.Rows(fila).Item("codmoneda") = TextBox16.Tag Then
@@ -601,6 +607,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
 
 
                             pass = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(fila).Item("codtipocliente") = tipocliente Then
@@ -617,7 +624,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
                 End Select
             Next
         Next
-        ' Precio is reset for every row, so it starts at 0 and stays 0 when no row matches.
+        ' Precio starts at 0 and stays 0 when no row matches.
         TxtProductoPrecio.Text = Precio
         TxtProductoPrecio.TextoSQL(TxtProductoPrecio.Text)
     End Sub
