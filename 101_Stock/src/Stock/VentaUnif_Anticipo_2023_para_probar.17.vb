@@ -377,7 +377,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
                     End If
                     If sentfuncion.Validar_Tabla("ESTADOCLIENTE", "CLIENTES", "CODCLIENTE", TxtCliente.Tag, Principal.EmpCodigo, True) = 0 Then
                         CargarDatos = True
-                        If VentaAnticipo = False Then
+                        If VentaAnticipo = False And VentaConAnticipo = 1 Then
                             CargarDetalleVentaDT()
                             TxtProductoPrecio.ReadOnly = True
                         End If
