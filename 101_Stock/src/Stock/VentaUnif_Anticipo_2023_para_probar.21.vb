@@ -108,9 +108,13 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
                                                  TxtNumVenta.Text.Trim().Substring(0, 3), FacturacionElectronica.VentaDE.getDatosTabla)
                         If anulacionExitosa Then
                         Else
+                            formMotivoAnulacion.Dispose()
+                            frm.Dispose()
                             Exit Function
                         End If
                     Else
+                        formMotivoAnulacion.Dispose()
+                        frm.Dispose()
                         Exit Function
                     End If
                     formMotivoAnulacion.Dispose()
