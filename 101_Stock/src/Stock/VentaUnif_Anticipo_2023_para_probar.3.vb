@@ -289,7 +289,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
 
         TotalNeto = precioventaneto * cantidad
 
-        If TxtDetalleGravada.Text = 0 Then
+        If TxtDetalleGravada.Text = 0 OrElse Coefiva20 = 0 Then
             ExentaBruto = TotalBruto
             ExentaNeta = TotalNeto
             GravadaBruta = 0
@@ -308,7 +308,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
                 If precioventaneto = 1 Then
                     ModuloCodigo = "PRECIO DE VENTA"
                     If sentfuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, Principal.NumSistemas) Then
-                        precioventaneto = sentfuncion.Ajuste(precioventaneto / Coefiva20, 5)
+                        precioventaneto = sentfuncion.Ajuste(precioventaneto, 5)
                         ultimocosto = sentfuncion.Ajuste(ultimocosto / Coefiva20, 5)
                         costopromedio = sentfuncion.Ajuste(costopromedio / Coefiva20, 5)
                     End If
