@@ -106,12 +106,12 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
 
         nvoValorProductoIva = (precioneto * canvent)
 
-        ' TxtDetalleGravada is both the selector and an output. 0 sends the line to the exempt
-        ' side and anything else to the taxed side. The box is then overwritten with
+        ' TxtDetalleGravada is both the selector and an output. 0 (or a zero coefficient) sends
+        ' the line to the exempt side and anything else to the taxed side. The box is then overwritten with
         ' var_productosExenta, which is 0 on the exempt side and the gross amount on the taxed
         ' side. A taxed line with quantity or price 0 therefore comes back as exempt on the next
         ' call.
-        If CDbl(TxtDetalleGravada.Text) = 0 Then
+        If CDbl(TxtDetalleGravada.Text) = 0 OrElse iva = 0 Then
             var_productoGravada = vmoeda1
             var_ExentaNeta = nvoValorProductoIva
             var_productosExenta = 0
@@ -410,7 +410,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
             var_productosIva = GravadaNeta5 + GravadaNeta + MontoIva5 + MontoIva10
             var_GravadaBaseIva = GravadaNeta5 + GravadaNeta
         Else
-            var_productoGravada = BaseExenta + NvoDescuento
+            var_productoGravada = BaseExenta + nvoValorDescuento2
             var_ExentaNeta = BaseExenta
         End If
         var_GravadaNetaDet = MontoIva5 + MontoIva10
