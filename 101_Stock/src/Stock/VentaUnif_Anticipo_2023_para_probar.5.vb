@@ -84,10 +84,10 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         baseIva = 0
 
         Dim my2 As Decimal
-        ' my2 is taken on the entered price. With a discount the net amount starts from
-        ' precioventalista, otherwise from the entered price. Example: precio 20000 at 10% gives
+        ' my2 is taken on the list price. With a discount the net amount starts from
+        ' precioventalista, otherwise from the entered price. Example: precioventalista 20000 at 10% gives
         ' my2 2000.
-        my2 = Math.Round(precio * DescItem / 100, DecimalesSet2, MidpointRounding.AwayFromZero)
+        my2 = Math.Round(precioventalista * DescItem / 100, DecimalesSet2, MidpointRounding.AwayFromZero)
         Dim importeneto As Decimal
         If DescItem > 0 Then
             importeneto = Math.Round(precioventalista - my2, DecimalesSet2, MidpointRounding.AwayFromZero)
@@ -106,10 +106,10 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         baseIva = Math.Round(precionew, DecimalesSet2, MidpointRounding.AwayFromZero)
 
 
-        ' Math.Round without a digits argument rounds to a whole number whatever DecimalesSet2 is.
+        ' The per-unit advance is rounded to DecimalesSet2 decimals.
         ' With precionew 10000, PorcenAnticipo 30 and cantidad 2, baseIva is 3000,
         ' MontoAnticipoItem is 6000 and ivaCalculadoFinal is (10000 - 3000) * 2 = 14000.
-        baseIva = Math.Round(baseIva * (PorcenAnticipo / 100), MidpointRounding.AwayFromZero)
+        baseIva = Math.Round(baseIva * (PorcenAnticipo / 100), DecimalesSet2, MidpointRounding.AwayFromZero)
         Dim MontoAnticipoItem = Math.Round(cantidad * baseIva, DecimalesSet2, MidpointRounding.AwayFromZero)
 
         ' The VAT split below works on the part of the price left after the per-unit advance, not
@@ -357,13 +357,25 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
 
         Dim DescuentoBonificado As Decimal
 
+        If porcen > 0 Then
+            For registro = 0 To detVentas.Rows.Count - 1
+                codproducto = detVentas.Rows(registro)("codproducto")
+                codestadoproducto = sentfuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codproducto, EmpCodigo, True)
+                If sentfuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", codestadoproducto, EmpCodigo, True) = "OFE" Then
+                    aplicardesc = False
+                    Exit For
+                End If
+            Next
+        End If
+
         For registro = 0 To detVentas.Rows.Count - 1
+            If aplicardesc = False Then Exit For
 
             codproducto = detVentas.Rows(registro)("codproducto")
             codestadoproducto = sentfuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codproducto, EmpCodigo, True)
 
-            ' An offer row stops the loop only when the discount is above 0. Rows before it have
-            ' already been rewritten. With a discount of 0, offer rows are recalculated too.
+            ' An offer row stops the loop only when the discount is above 0. Offer rows are looked
+            ' for first, so no row is rewritten then. With a discount of 0, offer rows are recalculated too.
             If sentfuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", codestadoproducto, EmpCodigo, True) = "OFE" Then
                 If porcen > 0 Then
                     aplicardesc = False
