@@ -180,14 +180,14 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         End If
 
         If VentaAnticipo Then
-            ' The "." thousands separators are removed and the "," decimal mark becomes ".", so
-            ' "1.234,50" becomes "1234.50". CDec then reads that text with the current culture. A
+            ' The "." thousands separators are removed and the "," decimal mark is kept, so
+            ' "1.234,50" becomes "1234,50". CDec then reads that text with the current culture. A
             ' quote total of zero or less leaves the percentage at 0 and avoids dividing by zero.
-            If CDec(TxtTotalPresupuestos.Text.Replace(".", "").Replace(",", ".")) > 0 Then
+            If CDec(TxtTotalPresupuestos.Text.Replace(".", "")) > 0 Then
                 ' Advance % = (exempt net + taxed base + IVA) * 100 / quote total. Example: (300 +
                 ' 1000 + 100) * 100 / 5600 = 25. The Tag keeps DecimalesSet2 decimals, and the
                 ' Text shows 2.
-                TxtPorcenAnticipo.Tag = Math.Round((acumExentaNeta + acumGravadaNeta + valorColumnaIva) * 100 / CDec(TxtTotalPresupuestos.Text.Replace(".", "").Replace(",", ".")), DecimalesSet2)
+                TxtPorcenAnticipo.Tag = Math.Round((acumExentaNeta + acumGravadaNeta + valorColumnaIva) * 100 / CDec(TxtTotalPresupuestos.Text.Replace(".", "")), DecimalesSet2)
                 TxtPorcenAnticipo.Text = Math.Round(CDec(TxtPorcenAnticipo.Tag), 2)
             Else
                 TxtPorcenAnticipo.Text = 0
@@ -360,10 +360,10 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         End If
 
         If VentaAnticipo Then
-            If CDec(TxtTotalPresupuestos.Text.Replace(".", "").Replace(",", ".")) > 0 Then
+            If CDec(TxtTotalPresupuestos.Text.Replace(".", "")) > 0 Then
                 ' Here the advance % is based on valor, the gross invoice total after discounts.
                 ' With 1350 and a quote of 5400 it gives 25.
-                TxtPorcenAnticipo.Text = Math.Round((valor * 100) / CDec(TxtTotalPresupuestos.Text.Replace(".", "").Replace(",", ".")), 2)
+                TxtPorcenAnticipo.Text = Math.Round((valor * 100) / CDec(TxtTotalPresupuestos.Text.Replace(".", "")), 2)
             Else
                 TxtPorcenAnticipo.Text = 0
             End If
