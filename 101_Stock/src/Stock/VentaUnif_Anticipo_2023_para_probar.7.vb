@@ -116,7 +116,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
             TxtProducto.Focus()
         End If
 
-        If TxtFocus.Text = "nolimpiar" Then
+        If TxtFocus.Text = "nolimpiar" OrElse TxtFocus.Text = "nolimpia" Then
             TxtProducto.Focus()
 
         End If
@@ -176,6 +176,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
             MonedaPredeterminadaGS()
         Else
             MonedaPredeterminadaDolares()
+            If TxtMonedaPrincipal.Text = "" OrElse Verificarcotizacion() = False Then Exit Sub
         End If
 
 
@@ -211,14 +212,17 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
             If Verificarcotizacion() = False Then
                 MessageBox.Show("No existe una cotización cargada para la fecha " & Date.Now.ToString("dd/MM/yyyy"), "Cotización", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Close()
+                Exit Sub
             End If
             DecimalCotizacion()
             DecimalMoneda()
             MonedaCotizacion()
-        Catch
+        Catch ex As Exception
             TxtMonedaPrincipal.Tag = 0
             TxtMonedaPrincipal.Text = ""
             LblMonedaPrincipal.Text = ""
+            Mensaje("No se pudo cargar la moneda predeterminada: " & ex.Message)
+            Close()
         Finally
 
         End Try
