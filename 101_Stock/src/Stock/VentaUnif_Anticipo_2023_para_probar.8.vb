@@ -219,7 +219,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
 
                 dr = sentVentas.Producto_Sucursal(detVentas.Rows(i - 1).Item("codproducto"), TxtSucursal.Tag)
                 Dim comparar As Decimal = detVentas.Rows(i - 1).Item("cantidad")
-                Dim existencia2 As Decimal
+                Dim existencia2 As Decimal = 0
                 While dr.Read
                     existencia2 = dr.Item("cantidad")
                 End While
@@ -386,7 +386,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         If CmdGrabar.Text = "&Grabar" Then
 
             UsuarioVenta = 0
-            Dim modificarusuario As New AccesoAutorizado
+            Using modificarusuario As New AccesoAutorizado
 
             modificarusuario.ShowDialog()
             If modificarusuario.Tag = True Then
@@ -493,6 +493,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
                 MsgBox("Acceso Denegado... Usted no puede grabar este comprobante!!!", 16, "Control de Acceso")
                 Exit Sub
             End If
+            End Using
         End If
 
         CheckBox1.Enabled = True
