@@ -44,6 +44,7 @@ Partial Class VentaUnif_Anticipo_2023_para_probar
             Else
                 DE.ProcesarDocumentoElectronicoSincrono(CodVenta, True)
             End If
+            Return True
 
         End If
     End Function
@@ -339,8 +340,8 @@ Partial Class VentaUnif_Anticipo_2023_para_probar
             LblSucursal.Text = dtMoverVentas.Rows(0).Item("DESSUCURSAL")
             TxtPresupuestoCompro.Text = dtMoverVentas.Rows(0).Item("NUMCOMPROPRESU")
             TxtPresupuesto.Text = dtMoverVentas.Rows(0).Item("NUMPRESUPUESTO")
-            TxtObra.Tag = dtMoverVentas.Rows(0).Item("NUMOBRA")
-            TxtObra.Text = dtMoverVentas.Rows(0).Item("CODOBRA")
+            TxtObra.Tag = dtMoverVentas.Rows(0).Item("CODOBRA")
+            TxtObra.Text = dtMoverVentas.Rows(0).Item("NUMOBRA")
             LblObra.Text = dtMoverVentas.Rows(0).Item("DESOBRA")
             LblNroPresupuesto.Text = TxtPresupuestoCompro.Text
             LblNroPresupuesto.Text = LblNroPresupuesto.Text.Trim + " " + TxtPresupuesto.Text.Trim
