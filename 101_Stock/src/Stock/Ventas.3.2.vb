@@ -315,7 +315,7 @@ Partial Public Class Ventas
             ' text, so the next check fails and the entered values are not cleared.
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
-            txtFocus.Focus()
+            If txtFocus.Text <> "nolimpia" Then txtFocus.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
