@@ -292,6 +292,7 @@ Partial Public Class Ventas
         dlgImprimir.ShowDialog()
         If dlgImprimir.DialogResult = Windows.Forms.DialogResult.Yes Then
 
+            nomImpresora = ""
             Try
                 dr = sentdetpc.Ultimo(TextBox3.Tag, Principal.IpMaquinaImp, Principal.EmpCodigo, Principal.SucCodigo)
                 Try
