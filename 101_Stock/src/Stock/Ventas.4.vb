@@ -150,8 +150,11 @@ Public Sub SugerirPrecio2(ByVal codigo As Long, ByVal CODIGO_LISTA As Long, ByVa
                         End If
                     Case 3
                         If detPrecio.Rows(i).Item("CODLISTA") = CODIGO_LISTAAUX And detPrecio.Rows(i).Item("codtipocliente") = tipocliente And detPrecio.Rows(i).Item("codmoneda") = TextBox15.Tag Then
-                            ' Unlike SugerirPrecio, pass 3 here takes the stored price with no
-                            ' currency conversion.
+                            ' As in SugerirPrecio, pass 3 converts the stored price to the sale
+                            ' currency.
+                            CODMONEDAVENTA = TxtMoneda1.Text
+                            CODMONEDAPRECIO = TxtMoneda24.Text
+                            txtPrecio.Text = sentFuncion.Ajuste(precioaumento * CODMONEDAPRECIO / CODMONEDAVENTA, canDecimales)
                             precioventa = txtPrecio.Text
                             ll = 5
                         End If
