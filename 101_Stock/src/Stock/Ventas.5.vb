@@ -86,15 +86,19 @@ Partial Public Class Ventas
                             nomImpresora = dr.Item("impresora")
                         End While
                     Catch
+                        Throw
                     Finally
                         dr.Close()
                     End Try
-                Catch
+                Catch ex As Exception
+                    Mensaje(ex.Message)
+                    msgBox.Dispose()
+                    Exit Sub
                 End Try
             End If
 
-            ' Any error in the lookup is swallowed and the name stays empty, so this message is
-            ' shown instead of printing.
+            ' Any error in the lookup is shown and the method returns, so this message is only
+            ' shown when no printer name was found.
             If nomImpresora = "" Then
                 Mensaje("No ha seleccionado una impresora")
             Else
@@ -145,10 +149,15 @@ Partial Public Class Ventas
         mRemision.Tag = detRemision
         mRemision.ShowDialog()
         mRemision.Dispose()
-        i.SetDataSource(informe.ImpRemision(cadCarpeta_bin, Principal.EmpCodigo, Principal.EmpDescripcion, Principal.SucCodigo, Principal.SucDescripcion, TextBox1.Text, canDecimales, detRemision))
-        i.PrintOptions.PrinterName = nomImpresora
-        ' Prints one uncollated copy. Pages 0 to 0 tells Crystal Reports to print every page.
-        i.PrintToPrinter(1, False, 0, 0)
+        Try
+            i.SetDataSource(informe.ImpRemision(cadCarpeta_bin, Principal.EmpCodigo, Principal.EmpDescripcion, Principal.SucCodigo, Principal.SucDescripcion, TextBox1.Text, canDecimales, detRemision))
+            i.PrintOptions.PrinterName = nomImpresora
+            ' Prints one uncollated copy. Pages 0 to 0 tells Crystal Reports to print every page.
+            i.PrintToPrinter(1, False, 0, 0)
+        Finally
+            i.Close()
+            i.Dispose()
+        End Try
 
     End Sub
 
