@@ -329,8 +329,10 @@ Partial Public Class Ventas
                     TextBox3.Tag = 0
                     TextBox3.Text = ""
                     TextBox3.Focus()
+                    Exit Sub
                 End If
                 nomImpresora = ""
+                TextBox4.Text = ""
 
                 Try
                     dr = sentdetpc.Ultimo(codcompro, IpMaquina, EmpCodigo, SucCodigo)
@@ -343,6 +345,7 @@ Partial Public Class Ventas
                             rango2 = dr("rango2")
                         End While
                     Catch
+                        TextBox4.Text = ""
                     Finally
                         dr.Close()
                     End Try
@@ -354,6 +357,7 @@ Partial Public Class Ventas
                     TextBox3.Text = ""
                     Label20.Text = ""
                     TextBox3.Focus()
+                    Exit Sub
                 End If
                 If numero >= Val(rango1) And numero <= Val(rango2) Then
                 Else
