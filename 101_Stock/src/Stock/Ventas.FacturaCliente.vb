@@ -147,6 +147,7 @@ Partial Public Class FacturaCliente
                     Me.Label19.Text = ""
                 End If
                 ClienteRapido.Dispose()
+                Ventas.Dispose()
                 Me.Enabled = True
                 Me.TextBox2.Focus()
                 ' Focus does not raise Validated, so the same lookup runs here on the number just
