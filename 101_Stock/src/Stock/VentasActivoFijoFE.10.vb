@@ -123,6 +123,7 @@ Partial Public Class VentasActivoFijoFE
                         Mensaje("Este producto ya está INACTIVO...")
                         TextBox9.Text = ""
                         TextBox9.Focus()
+                        Exit Sub
                     End If
 
                     DecimalCotizacionProducto()
@@ -243,6 +244,7 @@ Partial Public Class VentasActivoFijoFE
                             If (precio < precioventalista) Then
                                 Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                                 TxtMoneda4.TextoSQL(precioventalista)
+                                precio = precioventalista
                                 TxtMoneda4.Focus()
                             End If
                         End If
@@ -266,7 +268,6 @@ Partial Public Class VentasActivoFijoFE
                     ' the product and cannot be edited. Under any other status, only the discount
                     ' is locked.
                     If TextBox19.Text.Trim = "NOR" Then
-                        TxtMoneda29.Text = porcen
                         TxtMoneda29.ReadOnly = False 'Habilitar descuento cuando el estado es normal
                         TxtMoneda30.ReadOnly = False 'Habilitar comisión cuando el estado es normal
 
@@ -276,6 +277,7 @@ Partial Public Class VentasActivoFijoFE
                         Coddescu = sentFuncion.Validar_Tabla("CODDESCUENTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo)
 
                         porcen = sentFuncion.Validar_Tabla("PORCENTAJEDESCUENTO", "DESCUENTOPRODUCTO", "CODDESCUENTO", Coddescu, EmpCodigo)
+                        TxtMoneda29.Text = porcen
                     Else
 
                         TxtMoneda29.ReadOnly = True
@@ -396,6 +398,7 @@ Partial Public Class VentasActivoFijoFE
                     If (precio < precioventalista) Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.TextoSQL(precioventalista)
+                        precio = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
