@@ -315,6 +315,7 @@ Partial Public Class VentasActivoFijoFE
                             ' Setting nodo to 5 makes the increment below raise it to 6, so the Do
                             ' loop ends after this pass and no looser pass runs.
                             nodo = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i).Item("CODLISTA") = lista _
@@ -322,6 +323,7 @@ Partial Public Class VentasActivoFijoFE
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             precio = txtPrecio.Text
                             nodo = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i).Item("CODLISTA") = lista _
@@ -334,6 +336,7 @@ Partial Public Class VentasActivoFijoFE
                             txtPrecio.Text = sentFuncion.Ajuste((precio_moneda * cotiza2) / cotiza1, canDecimales)
                             precio = txtPrecio.Text
                             nodo = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i).Item("CODLISTA") = lista _
@@ -343,6 +346,7 @@ Partial Public Class VentasActivoFijoFE
                             txtPrecio.Text = sentFuncion.Ajuste((precio_moneda * cotiza2) / cotiza1, canDecimales)
                             precio = txtPrecio.Text
                             nodo = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(i).Item("CODLISTA") = lista Then
@@ -351,6 +355,7 @@ Partial Public Class VentasActivoFijoFE
                             txtPrecio.Text = sentFuncion.Ajuste((precio_moneda * cotiza2) / cotiza1, canDecimales)
                             precio = txtPrecio.Text
                             nodo = 5
+                            Exit For
                         End If
                 End Select
             Next
