@@ -97,10 +97,10 @@ Partial Public Class VentasActivoFijoFE
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If nodo.Attributes.GetNamedItem("key").Value = "MadreColor1" Then
+                If nodo.Attributes.GetNamedItem("key").Value = "VentasColor1" Then
                     TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If nodo.Attributes.GetNamedItem("key").Value = "MadreColor2" Then
+                If nodo.Attributes.GetNamedItem("key").Value = "VentasColor2" Then
                     BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
@@ -300,13 +300,15 @@ Partial Public Class VentasActivoFijoFE
                             nomImpresora = dr("impresora")
                         End While
                     Catch ex As Exception
-
+                        Throw
                     Finally
                         dr.Close()
                     End Try
 
                 Catch ex As Exception
-
+                    Mensaje(ex.Message)
+                    frmMsg.Dispose()
+                    Exit Sub
                 End Try
             End If
             If nomImpresora = "" Then
@@ -352,6 +354,8 @@ Partial Public Class VentasActivoFijoFE
         frmImpRemision.PrintOptions.PrinterName = nomImpresora
         ' This prints one copy, uncollated. Start and end pages of 0 print every page.
         frmImpRemision.PrintToPrinter(1, False, 0, 0)
+        frmImpRemision.Close()
+        frmImpRemision.Dispose()
 
     End Sub
 
