@@ -295,6 +295,7 @@ Partial Public Class VentasActivoFijoFE
             ' Printing an order needs the "PED" voucher type. A result of 0 means it is not
             ' defined for this company.
             codComprobante = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", "PED", EmpCodigo)
+            nomImpresora = ""
             If codComprobante = 0 Then
                 Mensaje("Debe tener el tipo de comprobante PED - PEDIDO asignado a una impresora y para su máquina...")
             Else
@@ -306,11 +307,15 @@ Partial Public Class VentasActivoFijoFE
                         While dr.Read
                             nomImpresora = dr!impresora
                         End While
-                    Catch
+                    Catch ex As Exception
+                        nomImpresora = ""
+                        Mensaje(ex.Message)
                     Finally
                         dr.Close()
                     End Try
-                Catch
+                Catch ex As Exception
+                    nomImpresora = ""
+                    Mensaje(ex.Message)
                 End Try
             End If
             If nomImpresora = "" Then
@@ -325,10 +330,15 @@ Partial Public Class VentasActivoFijoFE
         If nomImpresora = "" Then Mensaje("Comprobante no impreso") : Exit Sub
         Mensaje("Imprimiendo comprobante")
         reporte = New Reportes.impPedido()
-        reporte.SetDataSource(informe.ImpPedido(EmpCodigo, EmpDescripcion, SucCodigo, SucDescripcion, CLng(TextBox1.Text), canDecimales))
-        reporte.PrintOptions.PrinterName = nomImpresora
-        ' One copy, not collated. Start and end page 0 print every page.
-        reporte.PrintToPrinter(1, False, 0, 0)
+        Try
+            reporte.SetDataSource(informe.ImpPedido(EmpCodigo, EmpDescripcion, SucCodigo, SucDescripcion, CLng(TextBox1.Text), canDecimales))
+            reporte.PrintOptions.PrinterName = nomImpresora
+            ' One copy, not collated. Start and end page 0 print every page.
+            reporte.PrintToPrinter(1, False, 0, 0)
+        Finally
+            reporte.Close()
+            reporte.Dispose()
+        End Try
     End Sub
 
     Private Sub TxtMoneda30_Validated(sender As Object, e As EventArgs) Handles TxtMoneda30.Validated
