@@ -28,7 +28,8 @@ Partial Public Class VentasActivoFijoFE
 
                     Cantidad = DtCargarDetPed.Rows(i).Item("CANTIDADPEDIDO")
 
-                    ' ValidarCantidad returns stock on hand, not the quantity to sell. The line is
+                    ' ValidarCantidad returns stock on hand, or the ordered quantity when selling
+                    ' without stock is confirmed. The line is
                     ' capped to that stock only when it is below the ordered quantity.
                     If valido < Cantidad Then
                         MsgBox("El Producto " & DtCargarDetPed.Rows(i).Item("CODIGOBARRA") & " " & DtCargarDetPed.Rows(i).Item("DESPRODUCTO") & vbCrLf & "no tiene stock suficiente para cubrir este pedido." & vbCrLf & "El Producto se incluirá igual en la factura, pero solo con la cantidad disponible.", MsgBoxStyle.Information, "Verificación de Stock")
@@ -196,6 +197,7 @@ Partial Public Class VentasActivoFijoFE
                             ' Setting c to 5 makes the Loop Until exit once this pass ends,
                             ' because c then becomes 6.
                             c = 5
+                            Exit For
                         End If
                     Case 2
 
@@ -203,6 +205,7 @@ Partial Public Class VentasActivoFijoFE
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             resultado = txtPrecio.Text
                             c = 5
+                            Exit For
                         End If
 
 
@@ -217,6 +220,7 @@ Partial Public Class VentasActivoFijoFE
                             txtPrecio.Text = sentFuncion.Ajuste(((PRECIO * cotiz2) / cotiz1), canDecimales)
                             resultado = txtPrecio.Text
                             c = 5
+                            Exit For
                         End If
 
                     Case 4
@@ -226,6 +230,7 @@ Partial Public Class VentasActivoFijoFE
                             txtPrecio.Text = sentFuncion.Ajuste(((PRECIO * cotiz2) / cotiz1), canDecimales)
                             resultado = txtPrecio.Text
                             c = 5
+                            Exit For
                         End If
 
                     Case 5
@@ -275,8 +280,8 @@ Partial Public Class VentasActivoFijoFE
 
     ''' <summary>
     ''' Returns 0 when there is no stock record, when stock is 0 or less and negative stock is not
-    ''' allowed, or when the user declines to sell without stock. Otherwise it returns the stock on
-    ''' hand.
+    ''' allowed, or when the user declines to sell without stock. When the user confirms selling
+    ''' without stock it returns the ordered quantity. Otherwise it returns the stock on hand.
     ''' </summary>
     Private Function ValidarCantidad(ByVal codProducto As Long, ByVal codSucursal As Long, ByVal cantidad As Decimal) As Decimal
         Dim CantConsul As Decimal
@@ -285,6 +290,7 @@ Partial Public Class VentasActivoFijoFE
         dr = sentVentas.Producto_Sucursal(codProducto, codSucursal)
         If Not dr.HasRows Then
 
+            dr.Close()
             CantConsul = 0
         Else
             dr.Read()
@@ -313,6 +319,8 @@ Partial Public Class VentasActivoFijoFE
                         dr.Close()
                         Return 0
                     End If
+                    dr.Close()
+                    Return cantidad
                 End If
 
             End If
@@ -598,6 +606,7 @@ Partial Public Class VentasActivoFijoFE
     Public Sub Imprimir(ByVal codVenta As Integer, ByVal nomimpresora As String)
 
         Dim r As New Reportes.ImpFacturaElectronica
+        Try
         Dim path As String
         path = funcion.AppPath(False)
         Dim carga As New SentInformes.Informes
@@ -606,6 +615,9 @@ Partial Public Class VentasActivoFijoFE
         r.PrintOptions.PrinterName = nomimpresora.Trim
         ' Sends one copy straight to the named printer, without a dialog.
         r.PrintToPrinter(1, False, 0, 1)
+        Finally
+            r.Dispose()
+        End Try
     End Sub
 
 #End Region
@@ -618,13 +630,16 @@ Partial Public Class VentasActivoFijoFE
             Mensaje("Se esta enviando el correo...")
             ' Disabled while sending so a second click cannot send the mail twice.
             btnEnviar.Enabled = False
+            Try
             ' The CDC is read from the same ventasde row as the status and identifies the approved
             ' document.
             Dim CDCString As String = funcion.Descripcion_Tabla("cdc", "ventasde", "codventa = " & CLng(Val(TextBox1.Text)) & " -------", TextBox1.Text, EmpCodigo)
             Dim m As FacturacionElectronica.VentaDE
             m = New FacturacionElectronica.VentaDE(CShort(EmpCodigo))
             m.DocumentoAprobado(CDCString)
-            btnEnviar.Enabled = True
+            Finally
+                btnEnviar.Enabled = True
+            End Try
         Else
             Mensaje("El comprobante aun no esta con un estadO APROBADO, intente enviarlo una vez que este aprobado")
         End If
