@@ -111,6 +111,8 @@ Partial Public Class VentasActivoFijoFE
         End If
         report.PrintOptions.PrinterName = nomImpresora
         report.PrintToPrinter(1, False, 0, 0)
+        report.Close()
+        report.Dispose()
 
 
     End Sub
@@ -140,6 +142,8 @@ Partial Public Class VentasActivoFijoFE
         report.SetDataSource(objInforme.impFacturaNuevoFormatoContinuo_NUEVO(appPath, EmpCodigo, SucCodigo, TextBox1.Text, canDecimales, cantidadLineas))
         report.PrintOptions.PrinterName = nomImpresora
         report.PrintToPrinter(0, False, 0, 0)
+        report.Close()
+        report.Dispose()
 
     End Sub
 
@@ -255,9 +259,9 @@ Partial Public Class VentasActivoFijoFE
                     "", "", "", "", "", "", "", "", "", "", "", "")
             If Campo_clave_tablas <> "0" Then
 
-                TextBox3.Tag = Campo_clave_tablas 'codigo numerico
-                TextBox3.Text = Campo_numero_tablas 'codigo alfanumerico
-                Label20.Text = Campo_descripcion_tablas 'descripcion o nombre o razon social
+                txtSucursalCob.Tag = Campo_clave_tablas 'codigo numerico
+                txtSucursalCob.Text = Campo_numero_tablas 'codigo alfanumerico
+                lblSucursalCob.Text = Campo_descripcion_tablas 'descripcion o nombre o razon social
             End If
             e.Handled = True
         End If
