@@ -140,7 +140,7 @@ Partial Public Class VentasActivoFijoFE
             detVentas.Rows(NLin - 1)("CodProducto") = sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
             detVentas.Rows(NLin - 1)("CodMoneda") = sentFuncion.Validar_Tabla("CODMONEDA", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
             detVentas.Rows(NLin - 1)("LINEAPEDIDO") = lineaPedido
-            ultimaLinea = 0
+            ultimaLinea = -1
         End If
         MakeTotales()
     End Sub
@@ -293,9 +293,9 @@ Partial Public Class VentasActivoFijoFE
                         dgDetalle.DataSource = Nothing
                     End If
                     limpiarDetalle()
-                    ' After an append ultimaLinea is 0, so the newest row is selected. After an
+                    ' After an append ultimaLinea is -1, so the newest row is selected. After an
                     ' edit, the edited row is selected.
-                    If ultimaLinea = 0 Then ultimaLinea = detVentas.Rows.Count - 1
+                    If ultimaLinea = -1 Then ultimaLinea = detVentas.Rows.Count - 1
                     Dim celda As New DataGridCell(ultimaLinea, 0)
                     dgDetalle.CurrentCell = celda
                 End If
