@@ -323,6 +323,7 @@ Partial Public Class VentasActivoFijoFE
                 dsRecorrer = sentVentas.DsRecorrerCodigoElectronico(Principal.EmpCodigo, tipoprecio, "N")
             Else
                 txtNumSucursal.ReadOnly = True
+                dsRecorrer = sentVentas.DsRecorrerCodigoElectronico(Principal.EmpCodigo, tipoprecio, "N")
             End If
             AsignarDataBinds(dsRecorrer)
             CargarDatos = False
