@@ -203,9 +203,9 @@ Partial Public Class VentasActivoFijoFE
         txtNumSucursal.DataBindings.Add(New Binding("Tag", dsMoverVentas, "Table.CODSUCURSAL"))
         lblDescripSuc.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.DESSUCURSAL"))
 
-        txtSucursalCob.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.NUMSUCURSAL"))
-        txtSucursalCob.DataBindings.Add(New Binding("Tag", dsMoverVentas, "Table.CODSUCURSAL"))
-        lblSucursalCob.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.DESSUCURSAL"))
+        txtSucursalCob.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.NUMSUCURSALCOB"))
+        txtSucursalCob.DataBindings.Add(New Binding("Tag", dsMoverVentas, "Table.CODSUCCOBRADOR"))
+        lblSucursalCob.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.DESSUCURSALCOB"))
 
         TextBox18.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.DIRENVIO"))
         TxtMoneda27.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.COMISIONPROFESIONAL"))
@@ -220,19 +220,6 @@ Partial Public Class VentasActivoFijoFE
         TextBox21.DataBindings.Add(New Binding("Tag", dsMoverVentas, "Table.CODLISTA"))
         Label39.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.DESLISTA"))
         Label50.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.USUARIO"))
-
-        ' This test reads the radio state left by the previous load, because the instalment count
-        ' for this sale is only recomputed further down.
-        If RadioButton1.Checked = True Then
-            Dim Ingreso = funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & CLng(Val(TextBox1.Text)) & "----", "", EmpCodigo)
-            If Ingreso > 0 Then
-
-                limpiarFormaCobro()
-                CargarFormaDeCobro(Ingreso)
-            Else
-                limpiarFormaCobro()
-            End If
-        End If
 
         LimpiarDatabinds()
         LimpiarDatabindsMoneda()
@@ -256,6 +243,18 @@ Partial Public Class VentasActivoFijoFE
         Else
             RadioButton1.Checked = True
             RadioButton2.Checked = False
+        End If
+
+        ' This test reads the radio state set from the instalment count of this sale just above.
+        If RadioButton1.Checked = True Then
+            Dim Ingreso = funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & CLng(Val(TextBox1.Text)) & "----", "", EmpCodigo)
+            If Ingreso > 0 Then
+
+                limpiarFormaCobro()
+                CargarFormaDeCobro(Ingreso)
+            Else
+                limpiarFormaCobro()
+            End If
         End If
 
 
