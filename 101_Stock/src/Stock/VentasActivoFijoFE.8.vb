@@ -376,7 +376,7 @@ Partial Public Class VentasActivoFijoFE
             Return False
         End If
         'verificar validez comprobante
-        If CDate(TextBox5.Text.Trim) > CDate(validez) And validez <> "" Then
+        If validez <> "" AndAlso CDate(TextBox5.Text.Trim) > CDate(validez) Then
             MsgBox("La fecha del Numero de Timbrado de este comprobante ha pasado su fecha de validez, " & vbCrLf & " favor verificar el mismo", MsgBoxStyle.Critical, "Ventas")
             TextBox4.Text = ""
             TextBox3.Focus()
@@ -391,6 +391,11 @@ Partial Public Class VentasActivoFijoFE
             If cmdGrabar.Enabled = True Then
                 If cmdGrabar.Text = "&Grabar" Then
                     If TextBox4.Text.Length > 0 Then
+                        If TextBox4.Text.Length < 8 Then
+                            Mensaje("El Número del Comprobante está incompleto")
+                            TextBox4.Focus()
+                            Exit Sub
+                        End If
                         numero = TextBox4.Text.Substring(8, TextBox4.TextLength - 8)
                         If TextBox4.Text.Substring(3, 1) = "-" And TextBox4.Text.Substring(7, 1) = "-" Then
                             TextBox4.Text = TextBox4.Text.Substring(0, 8) & numero.PadLeft(7, "0")
