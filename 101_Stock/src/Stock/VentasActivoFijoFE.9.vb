@@ -124,9 +124,11 @@ Partial Public Class VentasActivoFijoFE
             TextBox15.DataBindings.Add(New Binding("Tag", tablita, "Table.MONEDA1"))
             TextBox16.DataBindings.Add(New Binding("Tag", tablita, "Table.MONEDA2"))
         Catch
+            TxtMoneda1.Text = ""
+            TxtMoneda2.Text = ""
         Finally
             ' This runs in Finally, so the message also appears when the lookup threw. Any
-            ' exception is swallowed by the empty Catch.
+            ' exception is swallowed by the Catch, which clears both rates.
             If TxtMoneda1.Text.Length = 0 Or TxtMoneda2.Text.Length = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " + TextBox5.Text + " , por favor ingrese una")
             End If
