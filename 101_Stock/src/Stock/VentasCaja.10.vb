@@ -82,6 +82,7 @@ Partial Public Class VentasCaja
                         Mensaje("Este producto ya está INACTIVO...")
                         Me.TextBox9.Text = ""
                         Me.TextBox9.Focus()
+                        Exit Sub
                     End If
                     DecimalCotizacionProducto()
 
@@ -231,6 +232,7 @@ Partial Public Class VentasCaja
                     If precio < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         Me.TxtMoneda4.TextoSQL(precioventalista)
+                        precio = precioventalista
                         Me.TxtMoneda4.Focus()
                     End If
                 End If
@@ -292,11 +294,13 @@ Partial Public Class VentasCaja
     End Sub
 
     Private Sub textfocus2_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles textfocus2.GotFocus
-        ' The text acts as a step marker. "linea" adds the installment and switches the marker, so
-        ' the second check also runs in this same call and clears the entry fields for the next
-        ' installment.
+        ' The text acts as a step marker. "linea" adds the installment and, when amount and due
+        ' date are filled, switches the marker, so the second check also runs in this same call
+        ' and clears the entry fields for the next installment.
         If Me.textfocus2.Text = "linea" Then
+            Dim completo As Boolean = Me.TxtMoneda13.Text.Length > 0 And Me.TextBox25.Text.Length > 0
             agregarNuevaCuota()
+            If Not completo Then Exit Sub
             Me.textfocus2.Text = "agregarcuotas()"
             Me.textfocus2.Focus()
         End If
