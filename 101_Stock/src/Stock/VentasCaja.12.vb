@@ -155,9 +155,9 @@ Partial Public Class VentasCaja
             hastap = PrintDialog1.PrinterSettings.ToPage
             Report.PrintOptions.PrinterName = nomImpresora
             Report.PrintToPrinter(1, False, desdep, hastap)
-            Report.Close()
-            Report.Dispose()
         End If
+        Report.Close()
+        Report.Dispose()
     End Sub
     Public Sub Impfactura350()
         Dim sis As New Funcion.Sistema
@@ -197,9 +197,9 @@ Partial Public Class VentasCaja
             hastap = PrintDialog1.PrinterSettings.ToPage
             Report.PrintOptions.PrinterName = nomImpresora
             Report.PrintToPrinter(1, False, desdep, hastap)
-            Report.Close()
-            Report.Dispose()
         End If
+        Report.Close()
+        Report.Dispose()
     End Sub
 
     Private Sub TxtMoneda17_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMoneda17.Validated
@@ -225,12 +225,14 @@ Partial Public Class VentasCaja
                     For i = 0 To detVentas.Rows.Count - 1
                         codigop = detVentas.Rows(i)("codproducto")
                         estprodcod = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codigop, EmpCodigo)
-                        ' An offer item stops the loop only when a discount is being applied. With
-                        ' 0% the loop runs through and clears the discount on every line.
+                        ' An offer item met while a discount is being applied restarts the loop
+                        ' at 0%. With 0% the loop runs through and clears the discount on every line.
                         If sentFuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", estprodcod, EmpCodigo) = "OFE" Then
                             If porcen > 0 Then
                                 ofertacontrol = False
-                                Exit For
+                                porcen = 0
+                                i = -1
+                                Continue For
                             End If
                         End If
                         cant = detVentas.Rows(i)("cantidad")
@@ -453,6 +455,7 @@ Partial Public Class VentasCaja
                             txtPrecio.Text = detPrecio.Rows(i)("precioventa")
                             precioventa = txtPrecio.Text
                             indexFilaPrecio = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i)("CODLISTA") = codlista And detPrecio.Rows(i)("codmoneda") = TextBox6.Tag Then
@@ -460,6 +463,7 @@ Partial Public Class VentasCaja
                             txtPrecio.Text = detPrecio.Rows(i)("precioventa")
                             precioventa = txtPrecio.Text
                             indexFilaPrecio = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i)("CODLISTA") = codlista And detPrecio.Rows(i)("codmoneda") = TextBox15.Tag Then
@@ -473,6 +477,7 @@ Partial Public Class VentasCaja
 
                             precioventa = txtPrecio.Text
                             indexFilaPrecio = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i)("CODLISTA") = codlista And detPrecio.Rows(i)("codmoneda") = TextBox16.Tag Then
@@ -483,6 +488,7 @@ Partial Public Class VentasCaja
 
                             precioventa = txtPrecio.Text
                             indexFilaPrecio = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(i)("CODLISTA") = codlista Then
