@@ -467,6 +467,8 @@ Partial Public Class VentasCaja
         rptDoc.PrintOptions.PrinterName = nomImpresora
         ' One copy, uncollated. A start and end page of 0 print every page.
         rptDoc.PrintToPrinter(1, False, 0, 0)
+        rptDoc.Close()
+        rptDoc.Dispose()
     End Sub
 
     Private Sub MakeTableRemision()
