@@ -444,9 +444,12 @@ Partial Public Class VentasCaja
 
     End Sub
 
+    Private precioSinPorcen As Decimal
+    Private precioConPorcen As Decimal
+
     ''' <summary>
-    ''' Adds TxtMoneda30 percent on top of whatever price TxtMoneda4 holds now. Each validation with
-    ''' a nonzero percent raises it again: 200 at 15% gives 230, then 264.50. Values outside 0 to
+    ''' Adds TxtMoneda30 percent to the price in TxtMoneda4 before any percent was applied here.
+    ''' Validating again does not compound: 200 at 15% gives 230 each time. Values outside 0 to
     ''' 100 keep focus and leave the price unchanged.
     ''' </summary>
     Private Sub TxtMoneda30_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMoneda30.Validated
@@ -458,9 +461,12 @@ Partial Public Class VentasCaja
             TxtMoneda30.Focus()
         Else
             precio = TxtMoneda4.Text
+            If precio <> precioConPorcen Then precioSinPorcen = precio
+            precio = precioSinPorcen
             porcenPrecio = TxtMoneda30.Text
             precio = precio + ((precio * porcenPrecio) / 100)
             precio = Math.Round(precio, canDecimales)
+            precioConPorcen = precio
             TxtMoneda4.Text = precio
             TxtMoneda4.TextoSQL(TxtMoneda4.Text)
         End If
