@@ -57,12 +57,14 @@ Partial Public Class VentasCaja
                             txtPrecio.Text = detPrecio.Rows(a).Item("precioventa")
                             c = txtPrecio.Text
                             b = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(a).Item("CODLISTA") = CODIGO_LISTA_PRECIOS And detPrecio.Rows(a).Item("codmoneda") = TextBox6.Tag Then
                             txtPrecio.Text = detPrecio.Rows(a).Item("precioventa")
                             c = txtPrecio.Text
                             b = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(a).Item("CODLISTA") = CODIGO_LISTA_PRECIOS And detPrecio.Rows(a).Item("codmoneda") = TextBox15.Tag Then
@@ -74,6 +76,7 @@ Partial Public Class VentasCaja
                             txtPrecio.Text = Math.Round(d * f / e, canDecimales)
                             c = txtPrecio.Text
                             b = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(a).Item("CODLISTA") = CODIGO_LISTA_PRECIOS And detPrecio.Rows(a).Item("codmoneda") = TextBox16.Tag Then
@@ -82,6 +85,7 @@ Partial Public Class VentasCaja
                             txtPrecio.Text = Math.Round(d * f / e, canDecimales)
                             c = txtPrecio.Text
                             b = 5
+                            Exit For
                         End If
 
                     Case 5
