@@ -81,10 +81,16 @@ Partial Public Class VentasCaja
             Exit Sub
         End If
         If modificarFormaCobro = False Then
-            ' New lines are numbered count + 1; when editing, the selected line number is kept.
+            ' New lines are numbered one past the highest existing Linea; when editing, the
+            ' selected line number is kept.
             ' This number becomes the Linea key that ties cheque and card rows to this payment
             ' line.
-            lineaCobro = dtFormaCobro.Rows.Count + 1
+            lineaCobro = 1
+            For Each filaCobro As DataRow In dtFormaCobro.Rows
+                If filaCobro.RowState <> DataRowState.Deleted AndAlso CInt(filaCobro.Item("Linea")) >= lineaCobro Then
+                    lineaCobro = CInt(filaCobro.Item("Linea")) + 1
+                End If
+            Next
         End If
 
         cotizacion1.TextoSQL(CDec(TxtMoneda35.Text))
@@ -444,13 +450,13 @@ Partial Public Class VentasCaja
         ' Rows.Find returns Nothing when the selected payment line has no cheque row, so the reads
         ' below need such a row to exist.
         RowProducto = dtCheque.Rows.Find(dtFormaCobro.Rows(lineaCobro).Item("Linea"))
-        TextBox30.Tag = RowProducto("CodBanco")
-        TextBox30.Text = sentFuncion.Descripcion_Tabla("NUMBANCO", "BANCO", "CODBANCO", TextBox30.Tag, Principal.EmpCodigo)
-        Label55.Text = RowProducto("Banco")
+        TextBox31.Tag = RowProducto("CodBanco")
+        TextBox31.Text = sentFuncion.Descripcion_Tabla("NUMBANCO", "BANCO", "CODBANCO", TextBox31.Tag, Principal.EmpCodigo)
+        Label67.Text = RowProducto("Banco")
         TextBox27.Text = RowProducto("Numero")
-        TextBox29.Tag = RowProducto("CodEstado")
-        TextBox29.Text = sentFuncion.Descripcion_Tabla("NUMESTADO", "ESTADOCHEQUE", "CODESTADO", TextBox29.Tag, Principal.EmpCodigo)
-        Label51.Text = sentFuncion.Descripcion_Tabla("DESESTADO", "ESTADOCHEQUE", "CODESTADO", TextBox29.Tag, Principal.EmpCodigo)
+        TextBox30.Tag = RowProducto("CodEstado")
+        TextBox30.Text = sentFuncion.Descripcion_Tabla("NUMESTADO", "ESTADOCHEQUE", "CODESTADO", TextBox30.Tag, Principal.EmpCodigo)
+        Label63.Text = sentFuncion.Descripcion_Tabla("DESESTADO", "ESTADOCHEQUE", "CODESTADO", TextBox30.Tag, Principal.EmpCodigo)
         TextBox26.Text = RowProducto("Librador")
         TextBox28.Text = RowProducto("Vencimiento")
     End Sub
@@ -605,6 +611,7 @@ Partial Public Class VentasCaja
                 If Tarjeta = dtTarjeta.Rows(i).Item("Numero") Then
                     TabControl1.SelectedTab = TabPage4
                     Mensaje("Ya ha ingresado esta Tarjeta")
+                    aceptar = False
                     TextBox32.Focus()
                     Exit Sub
                 End If
@@ -636,10 +643,10 @@ Partial Public Class VentasCaja
         Dim RowProducto As DataRow
         ' Rows.Find returns Nothing when no card row exists for the selected line.
         RowProducto = dtTarjeta.Rows.Find(dtFormaCobro.Rows(lineaCobro).Item("Linea"))
-        TextBox32.Tag = RowProducto("CodTarjeta")
-        TextBox32.Text = RowProducto("TipoTarjeta")
-        Label56.Text = sentFuncion.Descripcion_Tabla("DESTARJETA", "TIPOTARJETA", "CODTARJETA", TextBox32.Tag, Principal.EmpCodigo)
-        TextBox31.Text = RowProducto("Numero")
+        TextBox33.Tag = RowProducto("CodTarjeta")
+        TextBox33.Text = sentFuncion.Descripcion_Tabla("NUMTIPOTARJE", "TIPOTARJETA", "CODTARJETA", TextBox33.Tag, Principal.EmpCodigo)
+        Label68.Text = sentFuncion.Descripcion_Tabla("DESTARJETA", "TIPOTARJETA", "CODTARJETA", TextBox33.Tag, Principal.EmpCodigo)
+        TextBox32.Text = RowProducto("Numero")
     End Sub
 
 #End Region
