@@ -411,6 +411,7 @@ Partial Public Class VentasCaja
             ' Puts back the line index saved before the click, since lineaCobro was already
             ' overwritten with the hit row.
             lineaCobro = i
+            modificarFormaCobro = False
             MsgBox(ex.ToString)
         Finally
             ' Focus returns to the payment code box whether the row loaded or failed.
@@ -627,7 +628,8 @@ Partial Public Class VentasCaja
             End If
 
         Catch ex As Exception
-
+            Me.cmdEnviarMail.Enabled = True
+            Mensaje(ex.Message)
         End Try
     End Sub
 
