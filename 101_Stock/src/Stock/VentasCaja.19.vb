@@ -119,9 +119,8 @@ Partial Public Class VentasCaja
                     End If
                 End If
 
-                ' When the new invoice price equals the price held in precio, Exit Sub leaves this
-                ' line and every later line as they are. MakeTotales and the offer message are
-                ' then skipped.
+                ' When the new invoice price equals the price held in precio, the line keeps that
+                ' price as its gross price and the loop goes on.
                 If precio <> preciofactura Then
                     TxtMoneda4.Text = precio
                     TxtMoneda4.TextoSQL(TxtMoneda4.Text)
@@ -129,7 +128,7 @@ Partial Public Class VentasCaja
                     precio = preciofactura
                     detVentas.Rows(linea).Item("precioventabruto") = precio
                 Else
-                    Exit Sub
+                    detVentas.Rows(linea).Item("precioventabruto") = preciofactura
                 End If
                 cantidad = detVentas.Rows(linea).Item("cantidad")
                 precio = detVentas.Rows(linea).Item("precioventabruto")
@@ -161,7 +160,7 @@ Partial Public Class VentasCaja
                 End If
 
 
-                gravada = cantidad * (precio - (precio * desc / 100))
+                gravada = cantidad * (precio - (precio * porcen / 100))
                 detVentas.Rows(linea).Item("Gravada") = Math.Round(gravada, canDecimales)
 
 
@@ -226,7 +225,8 @@ Partial Public Class VentasCaja
                     End If
                     preciofactura = precio + (precio * cotizacion / 100)
                     preciofactura = Math.Round(preciofactura, canDecimales)
-
+                Else
+                    preciofactura = precioventalista
                 End If
 
 
@@ -254,7 +254,7 @@ Partial Public Class VentasCaja
                 End If
 
 
-                gravada = cantidad * (preciofactura - (preciofactura * desc / 100))
+                gravada = cantidad * (preciofactura - (preciofactura * porcen / 100))
                 gravada = Math.Round(gravada, canDecimales)
                 detVentas.Rows(linea).Item("Gravada") = Math.Round(gravada, canDecimales)
 
@@ -278,6 +278,7 @@ Partial Public Class VentasCaja
     Private Sub ActualizarCaja()
 
         Dim i As Int32
+        Dim fallo As Boolean
 
         ' With modificarFormaCobro already True, only grid row 1 is selected and no fields are
         ' loaded.
@@ -326,9 +327,8 @@ Partial Public Class VentasCaja
                 TxtMoneda38.TextoSQL(importeIngresado)
 
 
-                ' This compares the text as it stands, while the Select in Finally compares it
-                ' trimmed.
-                Select Case TextBox23.Text
+                ' This compares the text trimmed, as the Select in Finally does.
+                Select Case TextBox23.Text.Trim
                     Case "CHE"
                         SeleccionaCheque()
                         modificarCheque = True
@@ -345,6 +345,7 @@ Partial Public Class VentasCaja
         Catch ex As Exception
             ' Restores the line number saved before it was set to 0.
             lineaCobro = i
+            fallo = True
             MsgBox(ex.ToString)
         Finally
             'Limpiamos los datos para que se cargue la nueva forma de cobro...
@@ -360,8 +361,8 @@ Partial Public Class VentasCaja
                     TextBox26.Text = Label19.Text
                     ' The cheque state is the one whose PRIORIDAD is 1.
                     TextBox30.Tag = sentFuncion.Descripcion_Tabla("CODESTADO", "ESTADOCHEQUE", "PRIORIDAD", 1, Principal.EmpCodigo)
-                    TextBox30.Text = sentFuncion.Descripcion_Tabla("NUMESTADO", "ESTADOCHEQUE", "CODESTADO", TextBox29.Tag, Principal.EmpCodigo)
-                    Label63.Text = sentFuncion.Descripcion_Tabla("DESESTADO", "ESTADOCHEQUE", "CODESTADO", TextBox29.Tag, Principal.EmpCodigo)
+                    TextBox30.Text = sentFuncion.Descripcion_Tabla("NUMESTADO", "ESTADOCHEQUE", "CODESTADO", TextBox30.Tag, Principal.EmpCodigo)
+                    Label63.Text = sentFuncion.Descripcion_Tabla("DESESTADO", "ESTADOCHEQUE", "CODESTADO", TextBox30.Tag, Principal.EmpCodigo)
                 Case "TAR"
                     ' The card tab opens only when no card number is entered yet.
                     If TextBox33.Text.Trim = "" Then
@@ -382,7 +383,7 @@ Partial Public Class VentasCaja
                     cmdAceptaFormaCobro.Focus()
             End Select
 
-            AgregarFormaCobro()
+            If Not fallo Then AgregarFormaCobro()
 
             cmdSalirFormaCobro_Click(Nothing, Nothing)
 
