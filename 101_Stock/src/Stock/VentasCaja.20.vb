@@ -66,17 +66,22 @@ Partial Public Class VentasCaja
                             Dim res As Boolean = Await FacturacionElectronica.Cancelacion.AnularComprobante(cdc, motiv.cbxMotivoSET.Text, CType(motiv.cbxMotivoSET.SelectedValue, Integer), Me.TextBox4.Text.Trim.Substring(0, 3), VentaDE.getDatosTabla)
 
                             If res = True Then
+                                Dim nroVenta As String = TextBox1.Text
                                 Dim correo As Task = New Task(Sub()
                                                                   Try
-                                                                      EnviarCorreoAnulacion(TextBox1.Text, cdc, 1)
+                                                                      EnviarCorreoAnulacion(nroVenta, cdc, 1)
                                                                   Catch ex As Exception
                                                                   End Try
                                                               End Sub)
                                 correo.Start()
                             Else
+                                motiv.Dispose()
+                                frmPrm.Dispose()
                                 Exit Sub
                             End If
                         Else
+                            motiv.Dispose()
+                            frmPrm.Dispose()
                             Exit Sub
                         End If
                         motiv.Dispose()
