@@ -112,12 +112,13 @@ Partial Public Class VentasCaja
         Dim porcenPrecio As Decimal = TxtMoneda30.Text
         Dim descuentoDetalle As Decimal = TxtMoneda29.Text
         iva = TxtMoneda6.Text
+        cantidad = TxtMoneda3.Text
         ultimocosto = TxtMoneda18.Text
         PrecioVenta = TxtMoneda28.Text
         Dim porcendescuPrecio As Decimal = TxtMoneda19.Text
         Dim descuPrecio As Decimal = TxtMoneda20.Text
         Dim porcenIva, preciolistaifv, precioventadiscontadoifv, precioventabruto, PrecioVentaNeto As Decimal
-        Dim precioventaindice As Decimal = TxtMoneda17.Text
+        Dim precioventaindice As Decimal = TxtMoneda4.Text
         preciolistaifv = TxtMoneda21.Text
         precioventadiscontadoifv = TxtMoneda22.Text
         PrecioVentaNeto = TxtMoneda23.Text
@@ -145,7 +146,7 @@ Partial Public Class VentasCaja
         If porcendesc > 100 Then porcendesc = 100
         gravada = precioventaindice * porcendesc / 100
         gravada = Math.Round(gravada, 2)
-        descuento = Math.Round((precioventalista * cantidad * porcendesc / 100), 2)
+        descuento = Math.Round((precioventaindice * cantidad * porcendesc / 100), 2)
         ' The else branch runs only when PrecioVentaNeto is nonzero, so the divisions by it below
         ' cannot divide by zero.
         If (TxtMoneda6.Text = 0 And descuentoDetalle <> 100) Or PrecioVentaNeto = 0 Then
@@ -225,8 +226,8 @@ Partial Public Class VentasCaja
             detVentas.Rows(numFila - 1)("CodProducto") = sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
             detVentas.Rows(numFila - 1)("CodMoneda") = sentFuncion.Validar_Tabla("CODMONEDA", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
             detVentas.Rows(numFila - 1)("ActualizarStock") = sentFuncion.Validar_Tabla("ACTUALIZARSTOCK", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
-            ' Zero tells agregarDetalle to select the newest row.
-            ultimaLinea = 0
+            ' Minus one tells agregarDetalle to select the newest row.
+            ultimaLinea = -1
         End If
         MakeTotales()
     End Sub
@@ -358,9 +359,9 @@ Partial Public Class VentasCaja
             dgDetalle.DataSource = Nothing
         End If
         limpiarDetalle()
-        ' ultimaLinea is zero after an append, so the last row is selected. After an edit it holds
+        ' ultimaLinea is minus one after an append, so the last row is selected. After an edit it holds
         ' the edited row's index.
-        If ultimaLinea = 0 Then ultimaLinea = detVentas.Rows.Count - 1
+        If ultimaLinea = -1 Then ultimaLinea = detVentas.Rows.Count - 1
         Dim cellgrilla As New DataGridCell(ultimaLinea, 0)
         dgDetalle.CurrentCell = cellgrilla
     End Sub
@@ -368,7 +369,7 @@ Partial Public Class VentasCaja
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
-            TextBox9.Focus()
+            If txtFocus.Text <> "nolimpia" Then TextBox9.Focus()
         End If
         ' Reached on the same focus event right after the "linea" branch, because that branch set
         ' this text before calling agregarDetalle. So one focus both adds the line and clears the
