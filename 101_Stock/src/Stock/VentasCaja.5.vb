@@ -317,11 +317,11 @@ Partial Public Class VentasCaja
                     Mensaje("Registro grabado con Numero de Comprobante: " & numero)
                 Else
                     Mensaje("Registro grabado correctamente")
+                End If
                     Dim CANT As Integer = sentFuncion.ExecuteScalar("SELECT COUNT(TC.CODCOMPROBANTE) FROM TIPOCOMPROBANTE TC WHERE TC.CODEMPRESA = " & Principal.EmpCodigo & " AND TC.CODCOMPROBANTE= " & TextBox3.Tag & "  AND ISNULL(TC.VENTAS,0) = 1 AND ISNULL(TC.ENVIOSET,0) = 1 ")
                     If CANT <> 0 Then
                         EnviarComprobanteElectronico(TextBox1.Text.Trim(), TextBox17.Tag)
                     End If
-                End If
             End If
             If Me.cmdGrabar.Text = "&GrabarMod." Then
                 '*************************************************************
