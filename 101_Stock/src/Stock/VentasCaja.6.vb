@@ -39,8 +39,9 @@ Partial Public Class VentasCaja
             Finally
 
             End Try
-            ' The printer name is kept in Principal.nomImpresora, so the lookup runs only while it
-            ' is empty. Once it is found, later calls reuse it.
+            ' The printer name is kept in Principal.nomImpresora and is looked up again on each
+            ' call, because it depends on the voucher type.
+            Principal.nomImpresora = ""
             If Principal.nomImpresora = "" Then
                 Try
                     ' The lookup is by voucher type (TextBox3.Tag), machine IP, company and
@@ -64,6 +65,7 @@ Partial Public Class VentasCaja
 
             If Principal.nomImpresora = "" Then
                 Call Mensaje("No ha seleccionado una impresora")
+                frm.Dispose()
                 Exit Sub
             End If
 
@@ -81,6 +83,8 @@ Partial Public Class VentasCaja
             For i As Integer = 1 To 1
                 ImpRepixDetalle.PrintToPrinter(1, False, 0, 0)                'imprimo
             Next
+            ImpRepixDetalle.Close()
+            ImpRepixDetalle.Dispose()
         End If
         frm.Dispose()
 
@@ -342,9 +346,12 @@ Partial Public Class VentasCaja
 
         DIRENVIO = (TextBox18.Text.Trim)
 
-        ' This needs at least one row in the fetched sale. An empty result raises an exception
-        ' here.
-        RemiAso = dsMoverVentas.Tables("Table").Rows(0)("NUMREMISION").ToString
+        ' This reads the first row of the fetched sale. An empty result leaves RemiAso empty.
+        If dsMoverVentas.Tables("Table").Rows.Count > 0 Then
+            RemiAso = dsMoverVentas.Tables("Table").Rows(0)("NUMREMISION").ToString
+        Else
+            RemiAso = ""
+        End If
 
         ' A null NUMREMISION turns into an empty string through ToString, so the label is cleared.
         If RemiAso.Length <> 0 Then
@@ -535,8 +542,8 @@ Partial Public Class VentasCaja
         If Not existeAC < 1 Then
 
             Dim estadoset As String
-            ' This reads the code from TextBox1's current text, not from parametro_busqueda.
-            estadoset = sentFuncion.ExecuteScalar("SELECT ISNULL(MAX(ESTADOSET),'') FROM VENTASDE WHERE CODVENTA = " & CLng(Val(TextBox1.Text.Trim))).ToUpper
+            ' This reads the code from parametro_busqueda, the sale just loaded.
+            estadoset = sentFuncion.ExecuteScalar("SELECT ISNULL(MAX(ESTADOSET),'') FROM VENTASDE WHERE CODVENTA = " & parametro_busqueda).ToUpper
             If estadoset.ToUpper = "APROBADO" Then
                 btnEnviar.Visible = False
             Else
