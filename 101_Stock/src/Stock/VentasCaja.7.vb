@@ -415,11 +415,6 @@ Partial Public Class VentasCaja
     End Sub
     Private Sub TextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
-        If KeyAscii <> 8 Then
-            If TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5 Then
-                TextBox5.AppendText("/")
-            End If
-        End If
         If KeyAscii = 13 Then
             TextBox5.Focus()
         End If
