@@ -34,6 +34,7 @@ Partial Public Class VentasCaja
                     Else
                         TextBox2.Focus()
                     End If
+                    MsgBox.Dispose()
                 Else
                     Label19.Text = sentFuncion.Descripcion_Tabla("LTRIM(RTRIM(APELLIDO)+' '+ RTRIM(NOMBRE))", "CLIENTES", "NUMCLIENTE", TextBox2.Text, EmpCodigo)
                     tipocliente = sentFuncion.Validar_Tabla("CODTIPOCLIENTE", "CLIENTES", "NUMCLIENTE", TextBox2.Text, EmpCodigo)
@@ -88,6 +89,7 @@ Partial Public Class VentasCaja
                             TextBox13.Text = 1
                             cmdCobro.Visible = False
                         End If
+                        MsgBox.Dispose()
                     End If
                     If TextBox13.Text = 1 Then
                         If minimafecha <> "" Then
@@ -214,6 +216,11 @@ Partial Public Class VentasCaja
                             TextBox3.Focus()
                             Exit Sub
                         End If
+                        If Val(numero) > Val(rango2) Then
+                            MessageBox.Show("No posee números disponibles para facturar." & vbNewLine & "Comuníquese con su administrador.", "ATENCIÓN", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                            TextBox3.Focus()
+                            Exit Sub
+                        End If
                     Catch
                         If Val(numero) > Val(rango2) Then
                             MessageBox.Show("No posee números disponibles para facturar." & vbNewLine & "Comuníquese con su administrador.", "ATENCIÓN", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -224,8 +231,9 @@ Partial Public Class VentasCaja
                         dr.Close()
                     End Try
                 Catch
+                    TextBox4.Text = ""
                 End Try
-                TextBox4.Text = Me.TextBox17.Text.Trim & IpMaquina & TextBox4.Text.PadLeft(7, "0")
+                If TextBox4.Text <> "" Then TextBox4.Text = Me.TextBox17.Text.Trim & IpMaquina & TextBox4.Text.PadLeft(7, "0")
 
                 If TextBox4.Text = "" Then
                     Mensaje("Debe crear el tipo de comprobante " & numcompro & " en la Maquina " & IpMaquina & " !!!")
