@@ -41,7 +41,8 @@ Partial Public Class VentasCaja
             TextBox15.DataBindings.Add(New Binding("Tag", sentMonedaReporte, "Table.MONEDA1"))
             TextBox16.DataBindings.Add(New Binding("Tag", sentMonedaReporte, "Table.MONEDA2"))
         Catch ex As Exception
-
+            TxtMoneda1.Text = ""
+            TxtMoneda2.Text = ""
         Finally
             ' Finally runs even after the swallowed exception, so a failed load also leads to this
             ' message.
@@ -168,7 +169,7 @@ Partial Public Class VentasCaja
             sentOrdenprie = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
             TextBox14.DataBindings.Add(New Binding("tag", sentOrdenprie, "Table.CODPRIORIDAD"))
         Catch ex As Exception
-
+            TextBox14.Tag = Nothing
         Finally
             ' An unset Tag (Nothing) also compares equal to 0 here, so the message shows when no
             ' priority row loaded.
