@@ -31,6 +31,7 @@ Partial Public Class VentasCobro
         ' match sets row to 5, so the increment below ends the loop. The For still finishes the
         ' current pass, so the last matching row in that pass wins.
         Do While row <= 5
+            Dim paso As Integer = row
             For x = 0 To detPrecio.Rows.Count - 1
                 CodMoneda = detPrecio.Rows(x).Item("codmoneda")
                 DecimalPrecio(CodMoneda)
@@ -40,7 +41,7 @@ Partial Public Class VentasCobro
                 txtPrecio.Text = detPrecio.Rows(x).Item("precioventa") 'el precio de la lista 0 que funciona actualmente
                 precioComparar = txtPrecio.Text 'precio de la lista para comparar 
                 lista = detPrecio.Rows(x).Item("codlista")
-                Select Case row
+                Select Case paso
                     Case 1 'Convertir de cotizacion  a unidades que 
                         ' Pass 1 needs list, currency and priority to match. Pass 2 drops the
                         ' priority.
@@ -458,16 +459,19 @@ Partial Public Class VentasCobro
                     dr = sentdetpc.Ultimo(TextBox3.Tag, IpMaquina, Principal.EmpCodigo, Principal.SucCodigo)
                     Try
                         ' If several rows come back, the last one's printer is used. Errors are
-                        ' ignored and leave the name empty, which leads to the message below.
+                        ' passed to the outer handler, which reports them and stops.
                         While dr.Read()
                             nomImpresora = dr.Item("impresora")
                         End While
                     Catch ex As Exception
+                        Throw
                     Finally
                         dr.Close()
                     End Try
                 Catch ex As Exception
-
+                    Mensaje("Error al buscar la impresora: " & ex.Message)
+                    frmMensa.Dispose()
+                    Exit Sub
                 End Try
             End If
             If nomImpresora = "" Then
