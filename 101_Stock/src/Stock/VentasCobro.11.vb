@@ -644,6 +644,7 @@ Partial Public Class VentasCobro
         formSelec.ShowDialog()
         If formSelec.DialogResult = Windows.Forms.DialogResult.Yes Then
 
+            nomImpresora = ""
             Dim codCompRemito As Long = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", "PED", Principal.EmpCodigo)
             If codCompRemito = 0 Then
                 Mensaje("Debe tener el tipo de comprobante PED - PEDIDO asignado a una impresora y para su máquina...")
@@ -659,12 +660,14 @@ Partial Public Class VentasCobro
                             nomImpresora = dr.Item("impresora")
                         End While
                     Catch ex As Exception
-
+                        nomImpresora = ""
+                        Mensaje(ex.Message)
                     Finally
                         dr.Close()
                     End Try
                 Catch ex As Exception
-
+                    nomImpresora = ""
+                    Mensaje(ex.Message)
                 End Try
 
 
