@@ -255,12 +255,14 @@ Partial Public Class VentasCobro
                             ' Setting valor_bucle to 5 ends the Do after the current pass, because
                             ' the increment below turns it into 6.
                             valor_bucle = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(a).Item("CODLISTA") = CODLISTA And detPrecio.Rows(a).Item("codmoneda") = TextBox6.Tag Then
                             txtPrecio.Text = detPrecio.Rows(a).Item("precioventa")
                             Precio_decimal = txtPrecio.Text
                             valor_bucle = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(a).Item("CODLISTA") = CODLISTA And detPrecio.Rows(a).Item("codmoneda") = TextBox15.Tag Then
@@ -271,6 +273,7 @@ Partial Public Class VentasCobro
                             txtPrecio.Text = Ajuste((precioventa * Cotizacion2) / Cotizacion1, canDecimales)
                             Precio_decimal = txtPrecio.Text
                             valor_bucle = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(a).Item("CODLISTA") = CODLISTA And detPrecio.Rows(a).Item("codmoneda") = TextBox16.Tag Then
@@ -279,6 +282,7 @@ Partial Public Class VentasCobro
                             txtPrecio.Text = Ajuste((precioventa * Cotizacion2) / Cotizacion1, canDecimales)
                             Precio_decimal = txtPrecio.Text
                             valor_bucle = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(a).Item("CODLISTA") = CODLISTA Then
@@ -326,13 +330,15 @@ Partial Public Class VentasCobro
     End Sub
 #Region "Validaciones"
     ''' <summary>
-    ''' Returns 0 when the product must be left out. Otherwise it returns the stock on hand, which
-    ''' the caller compares with the ordered quantity. A branch with no stock row gives 0.
+    ''' Returns 0 when the product must be left out, and the ordered quantity when the user confirms
+    ''' selling without stock. Otherwise it returns the stock on hand, which the caller compares with
+    ''' the ordered quantity. A branch with no stock row gives 0.
     ''' </summary>
     Private Function ValidarCantidad(codProducto As Long, codSucursal As Long, cantidad As Decimal) As Decimal
 
         dr = sentVentas.Producto_Sucursal(codProducto, codSucursal)
         If Not dr.HasRows Then
+            dr.Close()
             Return 0
         Else
             Dim stockActual As Decimal
@@ -359,6 +365,8 @@ Partial Public Class VentasCobro
                         dr.Close()
                         Return 0
                     End If
+                    dr.Close()
+                    Return cantidad
 
                 End If
             End If
