@@ -58,7 +58,7 @@ Partial Public Class VentasCobro
                                 If dias > VencimientoFactura Then
                                     autorizavenci = sentFuncion.Validar_Tabla("AUTORIZAVENCIMIENTO", "AUTORIZACION", "IP", IpMaquina, EmpCodigo & " AND CODSUCURSAL = " & SucCodigo & " AND CODCLIENTE = " & TextBox2.Tag & " AND TOTALFACTURA = " & TxtMoneda12.TxtMonedaBase & " ")
                                     If autorizavenci = 0 Then
-                                        TextBox1.Text = sentautorizacion.Solicitud(IpMaquina, EmpCodigo, SucCodigo, TextBox2.Tag, UsuCodigo, TxtMoneda12.TxtMonedaBase, True, False, False)
+                                        sentautorizacion.Solicitud(IpMaquina, EmpCodigo, SucCodigo, TextBox2.Tag, UsuCodigo, TxtMoneda12.TxtMonedaBase, True, False, False)
                                         CasoVenci = 1
                                     End If
                                 End If
@@ -73,10 +73,9 @@ Partial Public Class VentasCobro
                                 Mone2 = TxtMoneda12.Text
                                 Limaxi = totalsaldo + totalcheques + (Mone2 * Mone1)
                                 If Limaxi > LimiteCredito Then
-                                    CasoVenci = 2
                                     autorizalimi = sentFuncion.Validar_Tabla("AUTORIZALIMITE", "AUTORIZACION", "IP", IpMaquina, EmpCodigo & " AND CODSUCURSAL = " & SucCodigo & " AND CODCLIENTE = " & TextBox2.Tag & " AND TOTALFACTURA = " & TxtMoneda12.TxtMonedaBase & " ")
                                     If autorizalimi = 0 Then
-                                        TextBox1.Text = sentautorizacion.Solicitud(IpMaquina, EmpCodigo, SucCodigo, TextBox2.Tag, UsuCodigo, TxtMoneda12.TxtMonedaBase, False, True, False)
+                                        sentautorizacion.Solicitud(IpMaquina, EmpCodigo, SucCodigo, TextBox2.Tag, UsuCodigo, TxtMoneda12.TxtMonedaBase, False, True, False)
                                         If CasoVenci = 1 Then
                                             CasoVenci = 3
                                         Else
