@@ -152,7 +152,7 @@ Partial Public Class TransferenciaCOPIA
             Exit Sub
         End If
         ' Val gives 0 for empty or non-numeric text, so these cases are rejected too.
-        If Val(TextBox40.Text.Trim) = 0 Then
+        If Val(TextBox40.Text.Trim.Replace(",", ".")) = 0 Then
             Mensaje("No ha cargado los kilometros a Recorrer")
             TextBox40.Focus()
             Exit Sub
