@@ -437,7 +437,7 @@ Partial Public Class TransferenciaCOPIA
 
     Private Sub TextBox41_Validated(sender As Object, e As EventArgs) Handles TextBox41.Validated
         If cmdGrabar.Enabled = True Then
-            If TextBox41.Text = "" Then
+            If TextBox41.Text = "" OrElse Not IsNumeric(TextBox41.Text) Then
                 Exit Sub
             End If
             ' A whole number is rounded to 0 decimals and anything else to 2. So 110 gives 10, 100
