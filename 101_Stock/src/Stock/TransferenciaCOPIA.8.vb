@@ -592,9 +592,8 @@ Partial Public Class TransferenciaCOPIA
     Private Sub TextBox12_Validated(sender As Object, e As EventArgs) Handles TextBox12.Validated
         If cmdGrabar.Enabled = True Then
             If TextBox12.Text = "" Then
-                ' An empty entry shows this message and then the invalid-date message too, because
-                ' IsDate("") is False.
                 Mensaje("La fecha del comprobante no puede quedar en blanco") : TextBox12.Focus()
+                Exit Sub
             End If
             If IsDate(TextBox12.Text) Then
                 ' CDate parses with the current culture, and the text is rewritten in that
@@ -602,6 +601,7 @@ Partial Public Class TransferenciaCOPIA
                 TextBox12.Text = CDate(TextBox12.Text)
             Else
                 Mensaje("La fecha introducida no es válida")
+                TextBox12.Focus()
             End If
         End If
     End Sub
