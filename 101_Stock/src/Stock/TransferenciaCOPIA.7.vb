@@ -101,6 +101,7 @@ Partial Public Class TransferenciaCOPIA
                 Mensaje("Este producto ya está INACTIVO...")
                 TextBox9.Text = ""
                 TextBox9.Focus()
+                Exit Sub
             End If
 
             preciotransferencialista = CDec(txtmoneda4.Text)
