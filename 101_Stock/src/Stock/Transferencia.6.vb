@@ -113,6 +113,7 @@ Partial Public Class Transferencia
                     Mensaje("Este producto ya está INACTIVO...")
                     TextBox9.Text = ""
                     TextBox9.Focus()
+                    Exit Sub
                 End If
 
                 ' Keeps the last cost in the product's own currency, before any conversion.
