@@ -108,6 +108,13 @@ Partial Public Class TransferenciaCOPIA
             codmoneda = TextBox6.Tag
             CotizacionMonedaProducto()
 
+            If TextBox10.Tag <> TextBox6.Tag And (TxtMoneda1.Text.Length = 0 Or TxtMoneda15.Text.Length = 0) Then
+                Mensaje("No existe una cotización cargada para la fecha " & TextBox5.Text & " , por favor ingrese una")
+                TextBox9.Text = ""
+                TextBox9.Focus()
+                Exit Sub
+            End If
+
             If TextBox10.Tag <> TextBox6.Tag Then
                 Dim utopropor As Decimal
                 Dim us, coti, cotipro As Decimal
