@@ -177,11 +177,13 @@ Partial Public Class TransferenciaCOPIA
         If TextBox5.Text = "" Then
             Mensaje("La fecha del comprobante no puede quedar en blanco")
             TextBox5.Focus()
+            Exit Sub
         End If
         If IsDate(TextBox5.Text) Then
             TextBox5.Text = CDate(TextBox5.Text)
         Else
             Mensaje("La fecha introducida no es válida")
+            TextBox5.Focus()
         End If
     End Sub
 
