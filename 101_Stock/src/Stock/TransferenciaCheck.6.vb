@@ -430,6 +430,8 @@ Partial Public Class TransferenciaCheck
         '***************************************************
         Report.PrintOptions.PrinterName = printerName
         Report.PrintToPrinter(1, False, 0, 0)
+        Report.Close()
+        Report.Dispose()
 
 
     End Sub
