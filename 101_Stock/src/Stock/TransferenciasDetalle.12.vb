@@ -78,9 +78,8 @@ Partial Public Class TransferenciasDetalle
                     ' TxtMoneda35 and still adds the line.
                     Dim pesoPromedio As Decimal = CDec(TxtMoneda3.Text) / sumcantidadenvase
                     If PesoMinimo > 0 Or PesoMaximo > 0 Then
-                        ' Bounds are inclusive, and both are applied once either one is above
-                        ' zero.
-                        If pesoPromedio >= PesoMinimo And pesoPromedio <= PesoMaximo Then
+                        ' Bounds are inclusive, and a maximum of zero sets no upper bound.
+                        If pesoPromedio >= PesoMinimo And (PesoMaximo = 0 Or pesoPromedio <= PesoMaximo) Then
                         Else
                             MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Transferencia")
                             ' Exit Sub comes before MakeDataSet, so the line is not added and the
