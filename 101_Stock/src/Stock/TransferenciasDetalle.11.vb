@@ -111,6 +111,7 @@ Partial Public Class TransferenciasDetalle
                                 actualizarProduccionProducto = False 'actualiza producción (cuando el producto tiene formula pollo , por ejemplo un pollo por sacrificio cliente)
                                 actualizarProduccionDevolucion = False
                                 TextBox6.Focus()
+                                MakeTotales()
                                 Exit Sub
                             End If
                         End If
