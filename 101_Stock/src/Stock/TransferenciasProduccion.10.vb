@@ -215,6 +215,7 @@ Partial Public Class TransferenciasProduccion
                                 actualizarProduccionProducto = False
                                 actualizarProduccionDevolucion = False
                                 TextBox6.Focus()
+                                Call MakeTotales()
                                 Exit Sub
                             ElseIf funcion.Validar_Tabla("P.CODPRODUCCION", "PRODUCCIONGALLINA P " &
                                                  "INNER JOIN PRODUCCIONGALLINADETALLE PD ON PD.CODPRODUCCION = P.CODPRODUCCION",
@@ -279,6 +280,7 @@ Partial Public Class TransferenciasProduccion
                             actualizarProduccionProducto = False
                             actualizarProduccionDevolucion = False
                             TextBox6.Focus()
+                            Call MakeTotales()
                             Exit Sub
                         Else
                             MsgBox("Esta Transferencia actualizará un proceso de Producción Gallina", MsgBoxStyle.Information, "Transferencia")
@@ -370,6 +372,7 @@ Partial Public Class TransferenciasProduccion
                             actualizarProduccionProducto = False
                             actualizarProduccionDevolucion = False
                             TextBox6.Focus()
+                            Call MakeTotales()
                             Exit Sub
                         Else
                             MsgBox("Esta Transferencia actualizará un proceso de Producción", MsgBoxStyle.Information, "Transferencia")
