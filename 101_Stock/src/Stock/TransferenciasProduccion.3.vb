@@ -257,7 +257,7 @@ Partial Public Class TransferenciasProduccion
             For i = 0 To dtEnvase.Rows.Count - 1
                 num = funcion.Validar_Tabla_Sin_Empresa("CODPRODUCTO", "ENVASE", "CODENVASE", dtEnvase.Rows(i).Item("CodEnvase"))
                 If num = 0 Then
-                    If detalleEnvase.IndexOf(dtEnvase.Rows(i).Item("NumEnvase").ToString.Trim) > 0 Then
+                    If detalleEnvase.IndexOf(" " & dtEnvase.Rows(i).Item("NumEnvase").ToString.Trim & ",") >= 0 Then
                     Else
                         detalleEnvase = detalleEnvase & " " & dtEnvase.Rows(i).Item("NumEnvase").ToString.Trim & ","
                     End If
