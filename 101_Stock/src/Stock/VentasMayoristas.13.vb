@@ -267,10 +267,8 @@ Partial Public Class VentasMayoristas
             If (TextBox9.Text.Length <> 12 And Resp = 0 And banlong12 = 0) Or (TextBox9.Text.Length = 12 And funcion.Verificar_ValorEntero("PESABLE", "PRODUCTOS", "CODPRODUCTO", Val(TextBox9.Tag), EmpCodigo) = 1) Then
                 ' Example: 25.5 over 5 containers gives 5.1, which must fall within both bounds.
                 PesoPromedio = CDec(TxtMoneda3.Text) / CantidadEnvase
-                ' If only the minimum is set, no average can pass, because it must also be at most
-                ' 0.
                 If PesoMinimo > 0 Or PesoMaximo > 0 Then
-                    If PesoPromedio >= PesoMinimo And PesoPromedio <= PesoMaximo Then
+                    If PesoPromedio >= PesoMinimo And (PesoMaximo = 0 Or PesoPromedio <= PesoMaximo) Then
                         'Por ahora sin accion
                     Else
                         MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Ventas")
