@@ -107,7 +107,7 @@ Partial Public Class VentasMinoristas
                 End If
                 'Fin de Cambios
                 If PesoMinimo > 0 Or PesoMaximo > 0 Then
-                    If Not (IvMo >= PesoMinimo And IvMo <= PesoMaximo) Then
+                    If Not (IvMo >= PesoMinimo And (PesoMaximo = 0 Or IvMo <= PesoMaximo)) Then
                         MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Ventas")
                         TextBox19.Focus()
                         Exit Sub
@@ -359,7 +359,7 @@ Partial Public Class VentasMinoristas
                 PesoVerificar = CDec(TxtMoneda3.Text)
                 'Verifica que el promedio de peso este entre el rango especificado
                 If PesoMinimo > 0 Or PesoMaximo > 0 Then
-                    If Not (PesoVerificar >= PesoMinimo And PesoVerificar <= PesoMaximo) Then
+                    If Not (PesoVerificar >= PesoMinimo And (PesoMaximo = 0 Or PesoVerificar <= PesoMaximo)) Then
                         MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Ventas")
                         limpiarDetalle()
                         TextBox9.Focus()
