@@ -77,7 +77,7 @@ Partial Public Class VentasMinoristas2015
             PesoMaximo = funcion.Descripcion_Tabla("''), (PESOMAXIMO", "PRODUCTOS", "CODPRODUCTO", Val(TextBox9.Tag), EmpCodigo)
             PesoActual = CType(TxtMoneda3, TextBox).Text
             If PesoMinimo > 0 Or PesoMaximo > 0 Then
-                If Not (PesoActual >= PesoMinimo And PesoActual <= PesoMaximo) Then
+                If Not (PesoActual >= PesoMinimo And (PesoMaximo = 0 Or PesoActual <= PesoMaximo)) Then
                     MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Ventas")
                     limpiarDetalle()
                     TextBox9.Focus()
