@@ -135,7 +135,7 @@ Partial Public Class VentasMinoristasCaja
                         ' zeroes TxtMoneda35 and the line is added without a weight check.
                         PesoProd = CDec(TxtMoneda3.Text) / PesoTot
                         If PesoMinimo > 0 Or PesoMaximo > 0 Then
-                            If Not (PesoProd >= PesoMinimo And PesoProd <= PesoMaximo) Then
+                            If Not (PesoProd >= PesoMinimo And (PesoMaximo = 0 Or PesoProd <= PesoMaximo)) Then
                                 ' In both branches the line is not added. When editing, the user
                                 ' corrects the quantity. For a new line, the container entry
                                 ' opens.
