@@ -360,8 +360,8 @@ Partial Public Class VentaUnif2022
             TxtPresupuestoCompro.Text = dtMoverVentas.Rows(0)("NUMCOMPROPRESU")
             TxtPresupuesto.Text = dtMoverVentas.Rows(0)("NUMPRESUPUESTO")
 
-            TxtObra.Tag = dtMoverVentas.Rows(0)("NUMOBRA")
-            TxtObra.Text = dtMoverVentas.Rows(0)("CODOBRA")
+            TxtObra.Tag = dtMoverVentas.Rows(0)("CODOBRA")
+            TxtObra.Text = dtMoverVentas.Rows(0)("NUMOBRA")
             LblObra.Text = dtMoverVentas.Rows(0)("DESOBRA")
 
 
