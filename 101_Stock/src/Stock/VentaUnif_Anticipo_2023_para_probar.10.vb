@@ -90,8 +90,8 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
 
             TxtPresupuestoCompro.Text = dtMoverVentas.Rows(0).Item("NUMCOMPROPRESU")
             TxtPresupuesto.Text = dtMoverVentas.Rows(0).Item("NUMPRESUPUESTO")
-            TxtObra.Tag = dtMoverVentas.Rows(0).Item("NUMOBRA")
-            TxtObra.Text = dtMoverVentas.Rows(0).Item("CODOBRA")
+            TxtObra.Tag = dtMoverVentas.Rows(0).Item("CODOBRA")
+            TxtObra.Text = dtMoverVentas.Rows(0).Item("NUMOBRA")
             LblObra.Text = dtMoverVentas.Rows(0).Item("DESOBRA")
 
             LblNroPresupuesto.Text = TxtPresupuestoCompro.Text
