@@ -234,6 +234,8 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
             End Select
 
             f.PrintToPrinter(1, False, 0, 0)
+            f.Close()
+            f.Dispose()
             i = i + 1
         Loop Until i > 3
 
