@@ -181,9 +181,14 @@ Partial Public Class VentasPunto
             Exit Sub
         End If
 
-        ' A new line takes Count + 1 as its Linea; when editing, lineaCobro keeps the selected
+        ' A new line takes one past the highest Linea; when editing, lineaCobro keeps the selected
         ' line.
-        If Not modificarFormaCobro Then lineaCobro = dtFormaCobro.Rows.Count + 1
+        If Not modificarFormaCobro Then
+            lineaCobro = 1
+            For Each filaCobro As DataRow In dtFormaCobro.Rows
+                If filaCobro.RowState <> DataRowState.Deleted AndAlso CInt(filaCobro.Item("Linea")) >= lineaCobro Then lineaCobro = CInt(filaCobro.Item("Linea")) + 1
+            Next
+        End If
         cotizacion1.Text = TxtMoneda30.Text
         cotizacion2.Text = TxtMoneda29.Text
         importeFormaCobro.Text = TxtMoneda28.Text
