@@ -473,9 +473,12 @@ Partial Public Class VentasPuntoCambio
         End If
 
         If modificarFormaCobro = False Then
-            ' A new line gets Linea one past the current row count. When editing, lineaCobro keeps
+            ' A new line gets Linea one past the highest one. When editing, lineaCobro keeps
             ' the line picked in the grid.
-            lineaCobro = dtFormaCobro.Rows.Count + 1
+            lineaCobro = 1
+            For Each filaCobro As DataRow In dtFormaCobro.Rows
+                If filaCobro.RowState <> DataRowState.Deleted AndAlso CInt(filaCobro.Item("Linea")) >= lineaCobro Then lineaCobro = CInt(filaCobro.Item("Linea")) + 1
+            Next
         End If
         cotizacion1.Text = TxtMoneda30.Text
         cotizacion2.Text = TxtMoneda29.Text
