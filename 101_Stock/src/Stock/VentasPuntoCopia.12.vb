@@ -31,11 +31,14 @@ Partial Public Class VentasPuntoCopia
                             Mensaje("Ingrese un Importe")
                             TxtMoneda28.Focus()
                         Else
-                            ' On a new entry lineaCobro becomes the next line number, count + 1.
+                            ' On a new entry lineaCobro becomes one past the highest line number.
                             ' When editing, it keeps the index of the selected row, which the
                             ' cheque and card handlers read through dtFormaCobro.Rows(lineaCobro).
                             If modificarFormaCobro = False Then
-                                lineaCobro = dtFormaCobro.Rows.Count + 1
+                                lineaCobro = 1
+                                For Each filaCobro As DataRow In dtFormaCobro.Rows
+                                    If filaCobro.RowState <> DataRowState.Deleted AndAlso CInt(filaCobro.Item("Linea")) >= lineaCobro Then lineaCobro = CInt(filaCobro.Item("Linea")) + 1
+                                Next
                             End If
                             ' The rates are copied into cotizacion1 and cotizacion2 before the
                             ' handlers run, because the conversion below reads cotizacion1.
