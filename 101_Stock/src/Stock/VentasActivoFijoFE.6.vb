@@ -68,7 +68,7 @@ Partial Public Class VentasActivoFijoFE
                                                 'Si el cliente tiene facturas pendientes de pago mayores a la cantidad de días definidos como Vencimiento en parámetros comerciales, necesita autorización
                                                 autorizavenci = sentFuncion.Validar_Tabla("AUTORIZAVENCIMIENTO", "AUTORIZACION", "IP", Principal.IpMaquina, CStr(Principal.EmpCodigo & " AND CODSUCURSAL = " & Principal.SucCodigo & " AND CODCLIENTE = " & TextBox2.Tag & " AND TOTALFACTURA = " & TxtMoneda12.TxtMonedaBase & " "))
                                                 If autorizavenci = 0 Then
-                                                    TextBox1.Text = sentautorizacion.Solicitud(Principal.IpMaquina, Principal.EmpCodigo, Principal.SucCodigo, TextBox2.Tag, Principal.UsuCodigo, TxtMoneda12.TxtMonedaBase, True, False, False)
+                                                    sentautorizacion.Solicitud(Principal.IpMaquina, Principal.EmpCodigo, Principal.SucCodigo, TextBox2.Tag, Principal.UsuCodigo, TxtMoneda12.TxtMonedaBase, True, False, False)
                                                     resp = 1
                                                 End If
                                             End If
@@ -82,7 +82,7 @@ Partial Public Class VentasActivoFijoFE
                                                 'el cliente supera el Limite de Credito definido, necesita autorización
                                                 autorizalimi = sentFuncion.Validar_Tabla("AUTORIZALIMITE", "AUTORIZACION", "IP", Principal.IpMaquina, CStr(Principal.EmpCodigo & " AND CODSUCURSAL = " & Principal.SucCodigo & " AND CODCLIENTE = " & TextBox2.Tag & " AND TOTALFACTURA = " & TxtMoneda12.TxtMonedaBase & " "))
                                                 If autorizalimi = 0 Then
-                                                    TextBox1.Text = sentautorizacion.Solicitud(Principal.IpMaquina, Principal.EmpCodigo, Principal.SucCodigo, TextBox2.Tag, Principal.UsuCodigo, TxtMoneda12.TxtMonedaBase, False, True, False)
+                                                    sentautorizacion.Solicitud(Principal.IpMaquina, Principal.EmpCodigo, Principal.SucCodigo, TextBox2.Tag, Principal.UsuCodigo, TxtMoneda12.TxtMonedaBase, False, True, False)
                                                     If resp = 1 Then resp = 3 Else resp = 2
                                                 End If
                                             End If
