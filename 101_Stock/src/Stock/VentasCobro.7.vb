@@ -116,6 +116,7 @@ Partial Public Class VentasCobro
                         Mensaje("Este producto ya está INACTIVO...")
                         TextBox9.Text = ""
                         TextBox9.Focus()
+                        Exit Sub
                     End If
                     DecimalCotizacionProducto()
                     TxtMoneda18.TextoSQL(TxtMoneda18.Text)
@@ -217,6 +218,7 @@ Partial Public Class VentasCobro
                             If preci_p < precioventalista Then
                                 Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                                 TxtMoneda4.TextoSQL(precioventalista)
+                                preci_p = precioventalista
                                 TxtMoneda4.Focus()
                             End If
                         End If
@@ -232,12 +234,12 @@ Partial Public Class VentasCobro
 
                     '-------------------------------------------------- Porcentaje de Descuentos
                     If TextBox19.Text.Trim = "NOR" Then
-                        TxtMoneda29.Text = porcen
                         TxtMoneda29.ReadOnly = False
                         TxtMoneda30.ReadOnly = False
                         comision = sentFuncion.TraeImporte("PORCENCOMI", "VENDEDOR", "NUMVENDEDOR", TextBox7.Text, EmpCodigo)
                         Dim coddescuento As Long = sentFuncion.Validar_Tabla("CODDESCUENTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo)
                         porcen = sentFuncion.Validar_Tabla("PORCENTAJEDESCUENTO", "DESCUENTOPRODUCTO", "CODDESCUENTO", coddescuento, EmpCodigo)
+                        TxtMoneda29.Text = porcen
                     Else
                         TxtMoneda29.ReadOnly = True
 
@@ -328,6 +330,7 @@ Partial Public Class VentasCobro
                     If preci_p < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.TextoSQL(precioventalista)
+                        preci_p = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
