@@ -517,6 +517,8 @@ Partial Public Class VentasCobro
 
         ' Prints one copy, uncollated. Page range 0 to 0 prints all pages.
         objImpresoraminforme.PrintToPrinter(1, False, 0, 0)
+        objImpresoraminforme.Close()
+        objImpresoraminforme.Dispose()
     End Sub
 
     Private Sub MakeTableRemision()
