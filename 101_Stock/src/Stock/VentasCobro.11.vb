@@ -696,6 +696,8 @@ Partial Public Class VentasCobro
             reporte.PrintOptions.PrinterName = nomImpresora
             ' Prints one uncollated copy; page numbers 0 and 0 print every page.
             reporte.PrintToPrinter(1, False, 0, 0)
+            reporte.Close()
+            reporte.Dispose()
 
         End If
     End Sub
