@@ -70,10 +70,10 @@ Partial Public Class GeneracionCodigo
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If node.Attributes.GetNamedItem("key").Value = "OrdenCompraColor1" Then
+                If node.Attributes.GetNamedItem("key").Value = "GeneracionCodigoColor1" Then
                     TopLeftColor.Color = System.Drawing.Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If node.Attributes.GetNamedItem("key").Value = "OrdenCompraColor2" Then
+                If node.Attributes.GetNamedItem("key").Value = "GeneracionCodigoColor2" Then
                     BottomRightColor.Color = System.Drawing.Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
