@@ -203,6 +203,30 @@ Public Class MovimientosVentasTests
     End Sub
 
     ''' <summary>
+    ''' After CRE gave the sale its number, a second voucher type with no range on this machine (NC):
+    ''' Ventas asks for its range and clears the type and the number, keeping none of CRE's.
+    ''' </summary>
+    <Fact>
+    Public Sub Venta_OtroComprobanteSinRangoEnLaMaquina_LoAvisaYBorraElNumero()
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim tipo As String = Nothing, numero As String = Nothing, aviso As String = Nothing
+            Sesion.Pulsar("ShowRoomToolStripMenuItem",
+                          Sub(f) Respondiendo(f, Sub()
+                                                     Dim v = CType(f, Ventas)
+                                                     v.cmdNuevo.PerformClick()
+                                                     Escribir(v.TextBox2, "15")
+                                                     Escribir(v.TextBox3, "CRE")
+                                                     Escribir(v.TextBox3, "NC")
+                                                     tipo = v.TextBox3.Text : numero = v.TextBox4.Text
+                                                     aviso = Principal.MDI.WinPopup1.WinPopupMensaje
+                                                 End Sub, Nothing))
+            Principal.MDI.Dispose()
+            Assert.Equal({"", "", "Debe crear el tipo de comprobante NC en la Maquina 001 !!!"}, {tipo, numero, aviso})
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' DevolucionFE from Movimientos > Devolucion de Venta: one of the two products of a cash sale comes
     ''' back; the return is stored, its quantity goes back to the branch's stock, and the customer's
     ''' receipt (CobroCliente) that it opens keeps the credit note on account: a receipt on account (TIPCOBRO
