@@ -171,6 +171,7 @@ Partial Public Class TransferenciasProduccion
                                     actualizarProduccionProducto = False
                                     actualizarProduccionDevolucion = False
                                     TextBox6.Focus()
+                                    Call MakeTotales()
                                     Exit Sub
                                 End If
                             End If
@@ -243,6 +244,7 @@ Partial Public Class TransferenciasProduccion
                                     actualizarProduccionProducto = False
                                     actualizarProduccionDevolucion = False
                                     TextBox6.Focus()
+                                    Call MakeTotales()
                                     Exit Sub
                                 End If
                             End If
@@ -331,6 +333,7 @@ Partial Public Class TransferenciasProduccion
                                 actualizarProduccionProducto = False
                                 actualizarProduccionDevolucion = False
                                 TextBox6.Focus()
+                                Call MakeTotales()
                                 Exit Sub
                             End If
                         Else
@@ -419,6 +422,7 @@ Partial Public Class TransferenciasProduccion
                                 actualizarProduccionProducto = False
                                 actualizarProduccionDevolucion = False
                                 Me.TextBox6.Focus()
+                                Call MakeTotales()
                                 Exit Sub
                             End If
                         Else
@@ -440,8 +444,7 @@ Partial Public Class TransferenciasProduccion
             End If
 
         End If
-        ' Totals are recomputed only on paths that reach here. The other Exit Sub paths above
-        ' skip this call.
+        ' Totals are recomputed here, and before each Exit Sub above.
         Call MakeTotales()
 
     End Sub
