@@ -26,6 +26,7 @@ Partial Public Class TransferenciasProduccion
                     Dim fila As String = ""
                     Dim varri As New ArrayList
                     Dim cont As Integer = 0
+                    Dim ticketProcesado As String = ""
 
                     Do
                         fila = sr.ReadLine()
@@ -91,8 +92,10 @@ Partial Public Class TransferenciasProduccion
                                         SentTransferenciasProduccion.InsertarBascula(codigoDeBascula, nroTicket, Fecha, Modelo, NroChapa, Pesador, Chofer, Producto, Color, PesoNeto, Peso1,
                                                                  Caj2, Pat2, Cap2, Pat1, Caj1, Cap1, Peso2, UsuCodigo, EmpCodigo)
                                     End If
+                                Else
+                                    ticketProcesado = codigoDeBascula & nroTicket
                                 End If
-                            Else
+                            ElseIf codigoDeBascula & nroTicket <> ticketProcesado Then
 
                                 Fecha = Mid(dato, 13, 2) & "/" & Mid(dato, 15, 2) & "/" & Mid(dato, 17, 4)
                                 Modelo = Mid(dato, 41, 10)
