@@ -473,6 +473,10 @@ Partial Public Class TransferenciaCOPIA
             TxtMoneda1.TextoSQL(TxtMoneda1.Text)
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
         Catch
+            TxtMoneda1.DataBindings.Clear()
+            TxtMoneda2.DataBindings.Clear()
+            TxtMoneda1.Text = ""
+            TxtMoneda2.Text = ""
 
         Finally
             ' Missing either the first or the second selling rate triggers the warning, including
