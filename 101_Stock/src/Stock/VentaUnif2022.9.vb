@@ -225,7 +225,7 @@ Partial Public Class VentaUnif2022
                             If DIFERENCIA > VencimientoFactura Then
                                 autorizavenci = sentfuncion.Validar_Tabla("AUTORIZAVENCIMIENTO", "AUTORIZACION", "IP", IpMaquina, EmpCodigo & " And CODSUCURSAL = " & SucCodigo & " And CODCLIENTE = " & TxtCliente.Tag & " ", True)
                                 If autorizavenci = 0 Then
-                                    TxtCodventa.Text = sentautorizacion.Solicitud_Condicion(IpMaquina, EmpCodigo, SucCodigo, TxtCondicionVenta.Tag, TxtCliente.Tag, UsuCodigo, TxtTotalFactura.TxtMonedaBase, True, False, False)
+                                    sentautorizacion.Solicitud_Condicion(IpMaquina, EmpCodigo, SucCodigo, TxtCondicionVenta.Tag, TxtCliente.Tag, UsuCodigo, TxtTotalFactura.TxtMonedaBase, True, False, False)
                                     valor = 1
                                 End If
                             End If
@@ -240,7 +240,7 @@ Partial Public Class VentaUnif2022
                             If sumadeuda > LimiteCredito Then
                                 autorizalimi = sentfuncion.Validar_Tabla("AUTORIZALIMITE", "AUTORIZACION", "IP", IpMaquina, EmpCodigo & " And CODSUCURSAL = " & SucCodigo & " And CODCLIENTE = " & TxtCliente.Tag & " ", True)
                                 If autorizalimi = 0 Then
-                                    TxtCodventa.Text = sentautorizacion.Solicitud_Condicion(IpMaquina, EmpCodigo, SucCodigo, TxtCondicionVenta.Tag, TxtCliente.Tag, UsuCodigo, TxtTotalFactura.TxtMonedaBase, False, True, False)
+                                    sentautorizacion.Solicitud_Condicion(IpMaquina, EmpCodigo, SucCodigo, TxtCondicionVenta.Tag, TxtCliente.Tag, UsuCodigo, TxtTotalFactura.TxtMonedaBase, False, True, False)
                                     If valor = 1 Then
                                         valor = 3
                                     Else
