@@ -305,7 +305,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
                 If aa > VencimientoFactura Then
                     autorizavenci = Validar_Tabla("AUTORIZAVENCIMIENTO", "AUTORIZACION", "IP", IpMaquina, EmpCodigo & " And CODSUCURSAL = " & SucCodigo & " And CODCLIENTE = " & TxtCliente.Tag & " ", True)
                     If autorizavenci = 0 Then
-                        TxtCodventa.Text = sentautorizacion.Solicitud_Condicion(IpMaquina, EmpCodigo, SucCodigo, TxtCondicionVenta.Tag, TxtCliente.Tag, UsuCodigo, TxtTotalFactura.TxtMonedaBase, True, False, False)
+                        sentautorizacion.Solicitud_Condicion(IpMaquina, EmpCodigo, SucCodigo, TxtCondicionVenta.Tag, TxtCliente.Tag, UsuCodigo, TxtTotalFactura.TxtMonedaBase, True, False, False)
                         vencimiento = 1
                     End If
                 End If
@@ -324,7 +324,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
 
                     autorizalimi = Validar_Tabla("AUTORIZALIMITE", "AUTORIZACION", "IP", IpMaquina, EmpCodigo & " And CODSUCURSAL = " & SucCodigo & " And CODCLIENTE = " & TxtCliente.Tag & " ", True)
                     If autorizalimi = 0 Then
-                        TxtCodventa.Text = sentautorizacion.Solicitud_Condicion(IpMaquina, EmpCodigo, SucCodigo, TxtCondicionVenta.Tag, TxtCliente.Tag, UsuCodigo, TxtTotalFactura.TxtMonedaBase, False, True, False)
+                        sentautorizacion.Solicitud_Condicion(IpMaquina, EmpCodigo, SucCodigo, TxtCondicionVenta.Tag, TxtCliente.Tag, UsuCodigo, TxtTotalFactura.TxtMonedaBase, False, True, False)
                         If vencimiento = 1 Then
                             vencimiento = 3
                         Else
