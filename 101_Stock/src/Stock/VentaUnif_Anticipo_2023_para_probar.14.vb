@@ -108,11 +108,10 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
                         actualizaStockTxt.Text = CStr(sentfuncion.Validar_Tabla("ACTUALIZARSTOCK", "PRODUCTOS", "CODPRODUCTO", CStr(TxtProducto.Tag), CStr(Principal.EmpCodigo), True))
                     Else
                         Mensaje("Ha ocurrido un error al recuperar los datos del producto")
-                        ' A Tag of 0 keeps the existence lookup below from running, because it
-                        ' requires Tag > 0.
                         TxtProducto.Tag = 0
                         TxtProducto.Text = ""
                         TxtProducto.Focus()
+                        Exit Sub
                     End If
 
                     DecimalCotizacionProducto()
