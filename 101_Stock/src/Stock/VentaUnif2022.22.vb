@@ -173,6 +173,8 @@ Partial Public Class VentaUnif2022
             ' One copy per pass. The copy number cont is passed to the data builder, so each copy
             ' gets its own data.
             report.PrintToPrinter(1, False, 0, 0) 'cantidad 1 cada copia la hace manualmente
+            report.Close()
+            report.Dispose()
         Next
 
         ' The sale is marked as printed only after the loop, including after a reprint.
