@@ -191,7 +191,7 @@ Partial Public Class Debitos
                 TextBox11.Text = 1
             End If
         Else
-            If cmdGrabar.Text = "&Grabar" And cmdGrabar.Text = "&GrabarMod." Then
+            If cmdGrabar.Enabled = True And (cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod.") Then
                 If detVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
@@ -208,7 +208,7 @@ Partial Public Class Debitos
             End If
         Else
 
-            If cmdGrabar.Text = "&Grabar" And cmdGrabar.Text = "&GrabarMod." Then
+            If cmdGrabar.Enabled = True And (cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod.") Then
                 If detVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
