@@ -191,7 +191,7 @@ Partial Public Class Debitos_FacturacionElectronica
                 TextBox11.Text = "1"
             End If
         Else
-            If Me.cmdGrabar.Text = "&Grabar" And Me.cmdGrabar.Text = "&GrabarMod." Then
+            If Me.cmdGrabar.Enabled = True And (Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod.") Then
                 If detVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
@@ -207,7 +207,7 @@ Partial Public Class Debitos_FacturacionElectronica
                 TextBox11.Text = "0"
             End If
         Else
-            If Me.cmdGrabar.Text = "&Grabar" And Me.cmdGrabar.Text = "&GrabarMod." Then
+            If Me.cmdGrabar.Enabled = True And (Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod.") Then
                 If detVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
