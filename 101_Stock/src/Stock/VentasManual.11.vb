@@ -750,7 +750,7 @@ Partial Public Class VentasManual
         Else
 
 
-            If Me.cmdGrabar.Text = "&Grabar" And Me.cmdGrabar.Text = "&GrabarMod." Then
+            If Me.cmdGrabar.Enabled = True And (Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod.") Then
 
                 If detVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
@@ -773,7 +773,7 @@ Partial Public Class VentasManual
         Else
 
 
-            If Me.cmdGrabar.Text = "&Grabar" And Me.cmdGrabar.Text = "&GrabarMod." Then
+            If Me.cmdGrabar.Enabled = True And (Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod.") Then
 
                 If detVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
