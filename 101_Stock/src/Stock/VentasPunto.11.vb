@@ -26,7 +26,7 @@ Partial Public Class VentasPunto
                 TextBox11.Text = 1
             End If
         Else
-            If cmdGrabar.Text = "&Grabar" And cmdGrabar.Text = "&GrabarMod." Then
+            If cmdGrabar.Enabled = True And (cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod.") Then
                 If detVentasPunto.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
@@ -43,7 +43,7 @@ Partial Public Class VentasPunto
                 TextBox11.Text = 0
             End If
         Else
-            If cmdGrabar.Text = "&Grabar" And cmdGrabar.Text = "&GrabarMod." Then
+            If cmdGrabar.Enabled = True And (cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod.") Then
                 If detVentasPunto.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
