@@ -185,7 +185,7 @@ Partial Public Class VentasTigre
                 TextBox11.Text = 1
             End If
         Else
-            If (cmdGrabar.Text = "&Grabar") And (cmdGrabar.Text = "&GrabarMod.") Then
+            If cmdGrabar.Enabled = True And ((cmdGrabar.Text = "&Grabar") Or (cmdGrabar.Text = "&GrabarMod.")) Then
                 If detVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
@@ -201,7 +201,7 @@ Partial Public Class VentasTigre
                 TextBox11.Text = 0
             End If
         Else
-            If (cmdGrabar.Text = "&Grabar") And (cmdGrabar.Text = "&GrabarMod.") Then
+            If cmdGrabar.Enabled = True And ((cmdGrabar.Text = "&Grabar") Or (cmdGrabar.Text = "&GrabarMod.")) Then
                 If detVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
