@@ -43,7 +43,7 @@ Partial Public Class VentasMayoristas
                     End If
                     If cantidad = 0 Then pesopromedio = 0 Else pesopromedio = CDec(TxtMoneda3.Text) / cantidad
                     If pesoMin > 0 Or pesoMax > 0 Then
-                        If Not (pesopromedio >= pesoMin And pesopromedio <= pesoMax) Then
+                        If Not (pesopromedio >= pesoMin And (pesoMax = 0 Or pesopromedio <= pesoMax)) Then
                             MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Ventas")
                             TextBox19.Focus()
                             Exit Sub
@@ -271,7 +271,7 @@ Partial Public Class VentasMayoristas
                             pesoMax = funcion.Descripcion_Tabla("''), (PESOMAXIMO", "PRODUCTOS", "CODPRODUCTO", Val(TextBox9.Tag), EmpCodigo)
                             pMin = TxtMoneda3.Text
                             If pesoMin > 0 Or pesoMax > 0 Then
-                                If Not (pMin >= pesoMin And pMin <= pesoMax) Then
+                                If Not (pMin >= pesoMin And (pesoMax = 0 Or pMin <= pesoMax)) Then
                                     MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Ventas")
                                     Call Me.limpiarDetalle()
                                     Me.TextBox9.Focus()
