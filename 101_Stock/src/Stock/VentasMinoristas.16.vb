@@ -72,7 +72,7 @@ Partial Public Class VentasMinoristas
                 Peso = (CDec(TxtMoneda3.Text) / Peso)
 
                 If PMenor > 0 Or PMayor > 0 Then
-                    If Peso >= PMenor And Peso <= PMayor Then
+                    If Peso >= PMenor And (PMayor = 0 Or Peso <= PMayor) Then
 
                     Else
                         MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Ventas")
