@@ -404,7 +404,7 @@ Partial Public Class VentasMinoristas2
             ' check.
             XPpromedio = CDec(TxtMoneda3.Text) / Xenv
             If mipesomin > 0 Or mipesomax > 0 Then
-                If XPpromedio >= mipesomin And XPpromedio <= mipesomax Then
+                If XPpromedio >= mipesomin And (mipesomax = 0 Or XPpromedio <= mipesomax) Then
 
                 Else
                     MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Ventas")
