@@ -411,7 +411,7 @@ Partial Public Class VentasMinoristas2
                     pesomedio = CDec(TxtMoneda3.Text) / cantidadUnidades
                 End If
                 If pesoMin > 0 Or pesoMax > 0 Then
-                    If pesomedio >= pesoMin And pesomedio <= pesoMax Then
+                    If pesomedio >= pesoMin And (pesoMax = 0 Or pesomedio <= pesoMax) Then
                         'si se cumplen las 2 condiciones sigue el algorirmo normal ... pidiendo el precio , etc
                     Else
                         MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Ventas")
