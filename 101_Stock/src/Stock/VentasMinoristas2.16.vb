@@ -90,7 +90,7 @@ Partial Public Class VentasMinoristas2
             PesoMax = funcion.Descripcion_Tabla("''), (PESOMAXIMO", "PRODUCTOS", "CODPRODUCTO", Val(TextBox9.Tag), EmpCodigo)
             Peso = TxtMoneda3.Text
             If PesoMin > 0 Or PesoMax > 0 Then
-                If (Peso < PesoMin Or Peso > PesoMax) Then
+                If (Peso < PesoMin Or (PesoMax > 0 And Peso > PesoMax)) Then
                     MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Ventas")
                     limpiarDetalle()
                     TextBox9.Focus()
