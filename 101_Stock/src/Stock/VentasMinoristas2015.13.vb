@@ -369,7 +369,7 @@ Partial Public Class VentasMinoristas2015
             End If
 
             If pesomin > 0 Or pesomax > 0 Then
-                If Not (peso >= pesomin And peso <= pesomax) Then
+                If Not (peso >= pesomin And (pesomax = 0 Or peso <= pesomax)) Then
                     MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Ventas")
                     TextBox19.Focus()
                     Exit Sub
