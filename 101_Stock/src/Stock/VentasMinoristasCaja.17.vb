@@ -204,7 +204,7 @@ Partial Public Class VentasMinoristasCaja
                         pesoPromProd = CDec(TxtMoneda3.Text) / pesoPromedio
                     End If
                     If pesoMinimo > 0 Or pesoMaximo > 0 Then
-                        If Not (pesoPromProd >= pesoMinimo And pesoPromProd <= pesoMaximo) Then
+                        If Not (pesoPromProd >= pesoMinimo And (pesoMaximo = 0 Or pesoPromProd <= pesoMaximo)) Then
                             MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical,
                                    "Ventas")
                             TextBox19.Focus()
@@ -362,7 +362,7 @@ Partial Public Class VentasMinoristasCaja
                                                                    Val(TextBox9.Tag), EmpCodigo)
                         pesoProd = CDec(TxtMoneda3.Text)
                         If pesoMinimoProd > 0 Or pesoMaximoProd > 0 Then
-                            If Not (pesoProd >= pesoMinimoProd And pesoProd <= pesoMaximoProd) Then
+                            If Not (pesoProd >= pesoMinimoProd And (pesoMaximoProd = 0 Or pesoProd <= pesoMaximoProd)) Then
                                 MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical,
                                        "Ventas")
                                 limpiarDetalle()
