@@ -80,7 +80,7 @@ Partial Public Class VentasMinoristasCaja
                 Dim _pesoPromedio As Decimal = TxtMoneda3.Text
 
                 If _pesoMinimo > 0 Or _pesoMaximo > 0 Then
-                    If Not (_pesoPromedio >= _pesoMinimo And _pesoPromedio <= _pesoMaximo) Then
+                    If Not (_pesoPromedio >= _pesoMinimo And (_pesoMaximo = 0 Or _pesoPromedio <= _pesoMaximo)) Then
                         MsgBox("El peso promedio no está dentro del márgen especificado", vbCritical, "Ventas")
                         limpiarDetalle() : TextBox9.Focus() : Exit Sub
                     End If
