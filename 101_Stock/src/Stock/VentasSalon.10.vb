@@ -87,10 +87,9 @@ Partial Public Class VentasSalon
             ' Example: 50 over flagged envases of 3 and 2 gives an average of 10.
             PesoPromedio = CDec(TxtMoneda3.Text) / cantidadenvase
 
-            ' The check runs when either limit is above zero, and then both bounds apply. With a
-            ' minimum of 10 and a maximum of 0, every average is rejected.
+            ' The check runs when either limit is above zero; a maximum of 0 sets no upper bound.
             If minimo > 0 Or maximo > 0 Then
-                If PesoPromedio >= minimo And PesoPromedio <= maximo Then
+                If PesoPromedio >= minimo And (maximo = 0 Or PesoPromedio <= maximo) Then
 
                 Else
                     MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Ventas")
