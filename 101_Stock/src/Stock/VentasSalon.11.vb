@@ -256,7 +256,7 @@ Partial Public Class VentasSalon
                     Dim pesoMax As Decimal = funcion.Descripcion_Tabla("''), (PESOMAXIMO", "PRODUCTOS", "CODPRODUCTO", Val(TextBox9.Tag), EmpCodigo)
                     Dim pesoProd As Decimal = TxtMoneda3.Text
                     If pesoMin > 0 Or pesoMax > 0 Then
-                        If pesoProd >= pesoMin And pesoProd <= pesoMax Then
+                        If pesoProd >= pesoMin And (pesoMax = 0 Or pesoProd <= pesoMax) Then
                             'ok está dentro del rango de peso
                         Else
                             MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Ventas")
