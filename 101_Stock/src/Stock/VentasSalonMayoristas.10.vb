@@ -119,7 +119,7 @@ Partial Public Class VentasSalonMayoristas
             'si existen los datos de pesos máximos y pesos mínimos los tien encuenta para el cálculo si no da error y expercuta el catch
             If PesoMinimo > 0 Or PesoMaximo > 0 Then
                 'si el peso promedio está dentor o fuera de los límites impide continuar. Para que no impida continuar quitar el exit sub
-                If PesoProm < PesoMinimo Or PesoProm > PesoMaximo Then
+                If PesoProm < PesoMinimo Or (PesoMaximo > 0 And PesoProm > PesoMaximo) Then
                     MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Ventas")
                     TxtMoneda33.Focus()
                     ' Leaves before MakeDataSet, so an out-of-range line is not stored.
