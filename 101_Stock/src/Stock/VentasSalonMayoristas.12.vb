@@ -75,7 +75,7 @@ Siguiente0:
                 Control_2 = CDec(TxtMoneda3.Text) / Control_1
             End If
             If pesoMinimo > 0 Or pesoMaximo > 0 Then
-                If Control_2 >= pesoMinimo And Control_2 <= pesoMaximo Then
+                If Control_2 >= pesoMinimo And (pesoMaximo = 0 Or Control_2 <= pesoMaximo) Then
                 Else
                     MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Ventas")
                     TextBox19.Focus()
@@ -204,7 +204,7 @@ Siguiente0:
                         pesoMaximo = funcion.Descripcion_Tabla("''), (PESOMAXIMO", "PRODUCTOS", "CODPRODUCTO", Val(TextBox9.Tag), EmpCodigo)
                         Peso_Cod = TxtMoneda3.Text
                         If pesoMinimo > 0 Or pesoMaximo > 0 Then
-                            If Peso_Cod >= pesoMinimo And Peso_Cod <= pesoMaximo Then
+                            If Peso_Cod >= pesoMinimo And (pesoMaximo = 0 Or Peso_Cod <= pesoMaximo) Then
                             Else
                                 MsgBox("El peso promedio no está dentro del márgen especificado", MsgBoxStyle.Critical, "Ventas")
                                 limpiarDetalle()
