@@ -47,7 +47,7 @@ Partial Public Class Debitos
                 If diferencia > VencimientoFactura Then
                     autorizavenci = sentFuncion.Validar_Tabla("AUTORIZAVENCIMIENTO", "AUTORIZACION", "IP", Principal.IpMaquina, Principal.EmpCodigo & " AND CODSUCURSAL = " & Principal.SucCodigo & " AND CODCLIENTE = " & TextBox2.Tag & " AND TOTALFACTURA = " & TxtMoneda12.TxtMonedaBase & " ")
                     If autorizavenci = 0 Then
-                        TextBox1.Text = sentautorizacion.Solicitud(Principal.IpMaquina, Principal.EmpCodigo, Principal.SucCodigo, TextBox2.Tag, Principal.UsuCodigo, TxtMoneda12.TxtMonedaBase, True, False, False)
+                        sentautorizacion.Solicitud(Principal.IpMaquina, Principal.EmpCodigo, Principal.SucCodigo, TextBox2.Tag, Principal.UsuCodigo, TxtMoneda12.TxtMonedaBase, True, False, False)
                         venciany = 1
                     End If
 
@@ -63,10 +63,9 @@ Partial Public Class Debitos
                 Dim valnota As Decimal = TxtMoneda12.Text
                 saldoclieactual = totalsaldo + totalcheques + (valnota * nevaventa)
                 If saldoclieactual > LimiteCredito Then
-                    venciany = 2
                     autorizalimi = sentFuncion.Validar_Tabla("AUTORIZALIMITE", "AUTORIZACION", "IP", Principal.IpMaquina, Principal.EmpCodigo & " AND CODSUCURSAL = " & Principal.SucCodigo & " AND CODCLIENTE = " & TextBox2.Tag & " AND TOTALFACTURA = " & TxtMoneda12.TxtMonedaBase & " ")
                     If autorizalimi = 0 Then
-                        TextBox1.Text = sentautorizacion.Solicitud(Principal.IpMaquina, Principal.EmpCodigo, Principal.SucCodigo, TextBox2.Tag, Principal.UsuCodigo, TxtMoneda12.TxtMonedaBase, False, True, False)
+                        sentautorizacion.Solicitud(Principal.IpMaquina, Principal.EmpCodigo, Principal.SucCodigo, TextBox2.Tag, Principal.UsuCodigo, TxtMoneda12.TxtMonedaBase, False, True, False)
                         If venciany = 1 Then
                             venciany = 3
                         Else
