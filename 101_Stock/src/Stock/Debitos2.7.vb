@@ -75,7 +75,7 @@ Partial Public Class Debitos2
                     'EL PRIMER MENSAJE AUTORIZA VENCIMIENTO
                     If autorizavenci = 0 Then
                         'pedir autorizacion
-                        TextBox1.Text = sentautorizacion.Solicitud(Principal.IpMaquina, Principal.EmpCodigo, Principal.SucCodigo, TextBox2.Tag, _
+                        sentautorizacion.Solicitud(Principal.IpMaquina, Principal.EmpCodigo, Principal.SucCodigo, TextBox2.Tag, _
                                                                    Principal.UsuCodigo, TxtMoneda12.TxtMonedaBase, True, False, False)
                         ControlVencimiento = 1 '1 para el venicmiento
                     End If
@@ -89,13 +89,12 @@ Partial Public Class Debitos2
                 total2 = TxtMoneda12.Text
                 SaldoMasTotalFactura = totalsaldo + totalcheques + (total2 * total1)
                 If SaldoMasTotalFactura > LimiteCredito Then
-                    ControlVencimiento = 2 '2 para el limite credito
                     'tenemos que ver si ya tiene autorizacion para este cliente en esta sucursal para esta venta
                     autorizalimi = sentFuncion.Validar_Tabla("AUTORIZALIMITE", "AUTORIZACION", "IP", Principal.IpMaquina, _
                                                              Principal.EmpCodigo & " AND CODSUCURSAL = " & Principal.SucCodigo & " AND CODCLIENTE = " & TextBox2.Tag & " AND TOTALFACTURA = " & TxtMoneda12.TxtMonedaBase & " ")
                     'EL SEGUNDO MENSAJE AUTORIZA LIMITE
                     If autorizalimi = 0 Then
-                        TextBox1.Text = sentautorizacion.Solicitud(Principal.IpMaquina, Principal.EmpCodigo, Principal.SucCodigo, TextBox2.Tag, _
+                        sentautorizacion.Solicitud(Principal.IpMaquina, Principal.EmpCodigo, Principal.SucCodigo, TextBox2.Tag, _
                                                                    Principal.UsuCodigo, TxtMoneda12.TxtMonedaBase, False, True, False)
                         If ControlVencimiento = 1 Then
                             'si ya paso por el mensaje 1 de vencimiento pero no por el 2 de limite de credito 
