@@ -33,7 +33,7 @@ Partial Public Class DebitosMod
                     autorizavenci = sentFuncion.Validar_Tabla("AUTORIZAVENCIMIENTO", "AUTORIZACION", "IP", IpMaquina, EmpCodigo & " AND CODSUCURSAL = " & SucCodigo & " AND CODCLIENTE = " & TextBox2.Tag & " AND TOTALFACTURA = " & TxtMoneda12.TxtMonedaBase & " ")
 
                     If autorizavenci = 0 Then
-                        TextBox1.Text = sentautorizacion.Solicitud(IpMaquina, EmpCodigo, SucCodigo, TextBox2.Tag, UsuCodigo, TxtMoneda12.TxtMonedaBase, True, False, False)
+                        sentautorizacion.Solicitud(IpMaquina, EmpCodigo, SucCodigo, TextBox2.Tag, UsuCodigo, TxtMoneda12.TxtMonedaBase, True, False, False)
                         tipocontrol = 1
                     End If
                 End If
@@ -45,11 +45,10 @@ Partial Public Class DebitosMod
                 Dim montoventa As Decimal = TxtMoneda12.Text
                 saldo = totalsaldo + totalcheques + (montoventa * cotizacion)
                 If saldo > LimiteCredito Then
-                    tipocontrol = 2
                     autorizalimi = sentFuncion.Validar_Tabla("AUTORIZALIMITE", "AUTORIZACION", "IP", IpMaquina, EmpCodigo & " AND CODSUCURSAL = " & SucCodigo & " AND CODCLIENTE = " & TextBox2.Tag & " AND TOTALFACTURA = " & TxtMoneda12.TxtMonedaBase & " ")
 
                     If autorizalimi = 0 Then
-                        TextBox1.Text = sentautorizacion.Solicitud(IpMaquina, EmpCodigo, SucCodigo, TextBox2.Tag, UsuCodigo, TxtMoneda12.TxtMonedaBase, False, True, False)
+                        sentautorizacion.Solicitud(IpMaquina, EmpCodigo, SucCodigo, TextBox2.Tag, UsuCodigo, TxtMoneda12.TxtMonedaBase, False, True, False)
                         If tipocontrol = 1 Then
                             tipocontrol = 3
                         Else
