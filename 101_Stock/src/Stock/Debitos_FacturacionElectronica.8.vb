@@ -97,7 +97,7 @@ Partial Public Class Debitos_FacturacionElectronica
                         autorizavenci = sentFuncion.Validar_Tabla("AUTORIZAVENCIMIENTO", "AUTORIZACION", "IP", Principal.IpMaquina, Principal.EmpCodigo & " AND CODSUCURSAL = " & Principal.SucCodigo & " AND CODCLIENTE = " & txtCliente.Tag & " AND TOTALFACTURA = " & TxtMoneda12.TxtMonedaBase & " ")
 
                         If autorizavenci = 0 Then
-                            TextBox1.Text = sentautorizacion.Solicitud(Principal.IpMaquina, Principal.EmpCodigo, Principal.SucCodigo,
+                            sentautorizacion.Solicitud(Principal.IpMaquina, Principal.EmpCodigo, Principal.SucCodigo,
                              txtCliente.Tag, Principal.UsuCodigo, TxtMoneda12.TxtMonedaBase, True, False, False)
                             resutltado = 1
                         End If
@@ -114,12 +114,11 @@ Partial Public Class Debitos_FacturacionElectronica
                     saldonew = totalsaldo + totalcheques + (VentaNeto * VCreditoDisponible)
 
                     If saldonew > LimiteCredito Then
-                        resutltado = 2
 
                         autorizalimi = sentFuncion.Validar_Tabla("AUTORIZALIMITE", "AUTORIZACION", "IP", Principal.IpMaquina, Principal.EmpCodigo & " AND CODSUCURSAL = " & Principal.SucCodigo & " AND CODCLIENTE = " & txtCliente.Tag & " AND TOTALFACTURA = " & TxtMoneda12.TxtMonedaBase & " ")
 
                         If autorizalimi = 0 Then
-                            TextBox1.Text = sentautorizacion.Solicitud(Principal.IpMaquina, Principal.EmpCodigo, Principal.SucCodigo, CLng(txtCliente.Tag), Principal.UsuCodigo,
+                            sentautorizacion.Solicitud(Principal.IpMaquina, Principal.EmpCodigo, Principal.SucCodigo, CLng(txtCliente.Tag), Principal.UsuCodigo,
                                                                        TxtMoneda12.TxtMonedaBase, False, True, False)
 
                             If resutltado = 1 Then
