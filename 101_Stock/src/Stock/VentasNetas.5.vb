@@ -180,7 +180,7 @@ Validar:
                         If dias > VencimientoFactura Then
                             autorizavenci = sentFuncion.Validar_Tabla("AUTORIZAVENCIMIENTO", "AUTORIZACION", "IP", IpMaquina, EmpCodigo & " AND CODSUCURSAL = " & SucCodigo & " AND CODCLIENTE = " & TextBox2.Tag & "  ", True)
                             If autorizavenci = 0 Then
-                                TextBox1.Text = sentautorizacion.Solicitud_NUEVA_Condicion(IpMaquina, EmpCodigo, SucCodigo, TextBox20.Tag, TextBox2.Tag, UsuCodigo, TxtMoneda12.TxtMonedaBase, TxtMoneda17.Text, True, False, False)
+                                sentautorizacion.Solicitud_NUEVA_Condicion(IpMaquina, EmpCodigo, SucCodigo, TextBox20.Tag, TextBox2.Tag, UsuCodigo, TxtMoneda12.TxtMonedaBase, TxtMoneda17.Text, True, False, False)
                                 flag = 1
                             End If
                         End If
@@ -194,7 +194,7 @@ Validar:
                         If montoven > LimiteCredito Then
                             autorizalimi = sentFuncion.Validar_Tabla("AUTORIZALIMITE", "AUTORIZACION", "IP", IpMaquina, EmpCodigo & " AND CODSUCURSAL = " & SucCodigo & " AND CODCLIENTE = " & TextBox2.Tag & "  ", True)
                             If autorizalimi = 0 Then
-                                TextBox1.Text = sentautorizacion.Solicitud_NUEVA_Condicion(IpMaquina, EmpCodigo, SucCodigo, TextBox20.Tag, TextBox2.Tag, UsuCodigo, TxtMoneda12.TxtMonedaBase, TxtMoneda17.Text, False, True, False)
+                                sentautorizacion.Solicitud_NUEVA_Condicion(IpMaquina, EmpCodigo, SucCodigo, TextBox20.Tag, TextBox2.Tag, UsuCodigo, TxtMoneda12.TxtMonedaBase, TxtMoneda17.Text, False, True, False)
                                 If flag = 1 Then
                                     flag = 3
                                 Else
