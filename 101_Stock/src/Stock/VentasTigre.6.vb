@@ -153,7 +153,7 @@ Partial Public Class VentasTigre
                         autorizavenci = sentFuncion.Validar_Tabla("AUTORIZAVENCIMIENTO", "AUTORIZACION", "IP", IpMaquina, CStr(EmpCodigo & " AND CODSUCURSAL = " & SucCodigo & " AND CODCLIENTE = " & TextBox2.Tag & "  "), True)
 
                         If autorizavenci = 0 Then
-                            TextBox1.Text = sentautorizacion.Solicitud_NUEVA_Condicion(IpMaquina, EmpCodigo, SucCodigo, TextBox20.Tag, TextBox2.Tag, UsuCodigo, TxtMoneda12.TxtMonedaBase, TxtMoneda17.Text, True, False, False)
+                            sentautorizacion.Solicitud_NUEVA_Condicion(IpMaquina, EmpCodigo, SucCodigo, TextBox20.Tag, TextBox2.Tag, UsuCodigo, TxtMoneda12.TxtMonedaBase, TxtMoneda17.Text, True, False, False)
                             impresion = 1
                         Else
 
@@ -171,7 +171,7 @@ Partial Public Class VentasTigre
                         autorizalimi = sentFuncion.Validar_Tabla("AUTORIZALIMITE", "AUTORIZACION", "IP", IpMaquina, CStr(EmpCodigo & " AND CODSUCURSAL = " & SucCodigo & " AND CODCLIENTE = " & TextBox2.Tag & "  "), True)
 
                         If autorizalimi = 0 Then
-                            TextBox1.Text = sentautorizacion.Solicitud_NUEVA_Condicion(IpMaquina, EmpCodigo, SucCodigo, TextBox20.Tag, TextBox2.Tag, UsuCodigo, TxtMoneda12.TxtMonedaBase, TxtMoneda17.Text, False, True, False)
+                            sentautorizacion.Solicitud_NUEVA_Condicion(IpMaquina, EmpCodigo, SucCodigo, TextBox20.Tag, TextBox2.Tag, UsuCodigo, TxtMoneda12.TxtMonedaBase, TxtMoneda17.Text, False, True, False)
                             If impresion = 1 Then
                                 impresion = 3
                             Else
