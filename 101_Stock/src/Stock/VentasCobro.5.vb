@@ -472,6 +472,7 @@ Partial Public Class VentasCobro
                 TextBox3.Tag = 0
                 TextBox3.Text = ""
                 TextBox3.Focus()
+                Exit Sub
             End If
 
             Principal.nomImpresora = ""
@@ -499,7 +500,7 @@ Partial Public Class VentasCobro
             End Try
 
 
-            TextBox4.Text = numSucursalPertenece & Principal.NroTimbrado & TextBox4.Text.PadLeft(7, "0")
+            If TextBox4.Text <> "" Or cmdGrabar.Text <> "&Grabar" Then TextBox4.Text = numSucursalPertenece & Principal.NroTimbrado & TextBox4.Text.PadLeft(7, "0")
 
             Dim fvalidez As String = Principal.funcion.Descripcion_Tabla("VALIDEZ", "DETPC", " IP = " & IpMaquina & " AND CODSUCURSAL = " & Principal.SucCodigo & " and CODCOMPROBANTE", codcompro, EmpCodigo)
             _NroTimbrado = Principal.funcion.Descripcion_Tabla("isnull(NROTIMBRADO, '')", "DETPC", " IP = " & IpMaquina & " AND CODSUCURSAL = " & Principal.SucCodigo & " and CODCOMPROBANTE", codcompro, EmpCodigo)
@@ -519,6 +520,7 @@ Partial Public Class VentasCobro
                 TextBox3.Text = ""
                 Label20.Text = ""
                 TextBox3.Focus()
+                Exit Sub
             End If
 
             If cmdGrabar.Text = "&Grabar" Then
