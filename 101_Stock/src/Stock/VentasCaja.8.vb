@@ -196,9 +196,11 @@ Partial Public Class VentasCaja
                     TextBox3.Tag = 0
                     TextBox3.Text = ""
                     TextBox3.Focus()
+                    Exit Sub
                 End If
                 TextBox35.Text = sentVentas.recuperarTimbrado(SucCodigo, codcompro, IpMaquina, EmpCodigo)
                 nomImpresora = ""
+                TextBox4.Text = ""
                 Try
                     dr = sentdetpc.Ultimo(codcompro, IpMaquina, EmpCodigo, SucCodigo)
                     Dim tieneid As Boolean = False
@@ -241,6 +243,7 @@ Partial Public Class VentasCaja
                     TextBox3.Text = ""
                     Label20.Text = ""
                     TextBox3.Focus()
+                    Exit Sub
                 End If
                 If Me.cmdGrabar.Text = "&Grabar" Then
                     If sentdetpc.ModificarActivoDetpc(EmpCodigo, SucCodigo, IpMaquina, 0, UsuCodigo, 0) = False Then
