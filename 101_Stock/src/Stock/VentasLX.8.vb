@@ -295,6 +295,7 @@ Partial Public Class VentasLX
                 TextBox3.Tag = 0
                 TextBox3.Text = ""
                 TextBox3.Focus()
+                Exit Sub
             End If
 
             nomImpresora = ""
@@ -318,7 +319,7 @@ Partial Public Class VentasLX
             Catch
             End Try
 
-            Me.TextBox4.Text = numSucursalPertenece & NroTimbrado & TextBox4.Text.PadLeft(7, "0"c)
+            If TextBox4.Text <> "" Or cmdGrabar.Text <> "&Grabar" Then Me.TextBox4.Text = numSucursalPertenece & NroTimbrado & TextBox4.Text.PadLeft(7, "0"c)
 
             Dim fechaValidez As String
 
@@ -343,6 +344,7 @@ Partial Public Class VentasLX
                 TextBox3.Text = ""
                 Label20.Text = ""
                 TextBox3.Focus()
+                Exit Sub
             End If
             If cmdGrabar.Text = "&Grabar" Then
 
