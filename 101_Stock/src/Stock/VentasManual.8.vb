@@ -202,6 +202,7 @@ Partial Public Class VentasManual
                 TextBox3.Tag = 0
                 TextBox3.Text = ""
                 TextBox3.Focus()
+                Exit Sub
             End If
 
             Principal.nomImpresora = ""
