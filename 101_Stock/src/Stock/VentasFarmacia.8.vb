@@ -349,6 +349,7 @@ Partial Public Class VentasFarmacia
                 TextBox3.Tag = 0
                 TextBox3.Text = ""
                 TextBox3.Focus()
+                Exit Sub
             End If
 
             Principal.nomImpresora = ""
@@ -383,7 +384,7 @@ Partial Public Class VentasFarmacia
             End If
 
 
-            TextBox4.Text = Principal.NroTimbrado & Principal.IpMaquina &
+            If TextBox4.Text <> "" Or cmdGrabar.Text <> "&Grabar" Then TextBox4.Text = Principal.NroTimbrado & Principal.IpMaquina &
                             TextBox4.Text.PadLeft(7, "0"c)
 
             'Alerta sobre el timbrado
@@ -413,6 +414,7 @@ Partial Public Class VentasFarmacia
                 TextBox3.Text = ""
                 Label20.Text = ""
                 TextBox3.Focus()
+                Exit Sub
             End If
 
             If Me.cmdGrabar.Text = "&Grabar" Then
