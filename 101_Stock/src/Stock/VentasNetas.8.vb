@@ -306,10 +306,12 @@ Partial Public Class VentasNetas
                 TextBox3.Tag = 0
                 TextBox3.Text = ""
                 TextBox3.Focus()
+                Exit Sub
             End If
             TextBox24.Text = sentVentas.recuperarTimbrado(TextBox17.Tag, codcompro, IpMaquina2, EmpCodigo)
 
             nomImpresora = ""
+            TextBox4.Text = ""
             Try
                 ' CRE and CON take their range from IpMaquina2, and all other types from
                 ' IpMaquina. IpMaquinafinal records which one was used.
@@ -360,6 +362,7 @@ Partial Public Class VentasNetas
                 TextBox3.Text = ""
                 Label20.Text = ""
                 TextBox3.Focus()
+                Exit Sub
             End If
 
             ' numero is compared with the range limits as numbers. Out of range clears the type,
