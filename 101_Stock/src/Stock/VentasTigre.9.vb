@@ -308,6 +308,7 @@ Partial Public Class VentasTigre
                 TextBox3.Tag = 0
                 TextBox3.Text = ""
                 TextBox3.Focus()
+                Exit Sub
             End If
 
             'obtener el timbrado factura contra timbrado nc 
@@ -316,6 +317,7 @@ Partial Public Class VentasTigre
 
 
             nomImpresora = ""
+            TextBox4.Text = ""
 
             Try
                 If TextBox3.Text = "CRE" Or TextBox3.Text = "CON" Then
@@ -368,6 +370,7 @@ Partial Public Class VentasTigre
                 TextBox3.Text = ""
                 Label20.Text = ""
                 TextBox3.Focus()
+                Exit Sub
             End If
             If (numero >= Val(rango1) And numero <= Val(rango2)) = False Then
                 If TextBox3.Text = "CRE" Or TextBox3.Text = "CON" Then
