@@ -34,6 +34,7 @@ Partial Public Class Debitos
                 TextBox3.Tag = 0
                 TextBox3.text = ""
                 TextBox3.Focus()
+                Exit Sub
             End If
             Principal.nomImpresora = ""
             Try
@@ -54,7 +55,7 @@ Partial Public Class Debitos
             Catch
 
             End Try
-            TextBox4.Text = numSucursalPertenece & Principal.PuntoExpedicion2 & TextBox4.Text.PadLeft(7, "0")
+            If TextBox4.Text <> "" Or cmdGrabar.Text <> "&Grabar" Then TextBox4.Text = numSucursalPertenece & Principal.PuntoExpedicion2 & TextBox4.Text.PadLeft(7, "0")
             Dim fechahasta As String = Principal.funcion.Descripcion_Tabla("VALIDEZ", "DETPC", " IP = " & Principal.IpMaquina & " AND CODSUCURSAL = " & Principal.SucCodigo & " and CODCOMPROBANTE", codcompro, Principal.EmpCodigo)
 
             If fechahasta <> "" AndAlso CType(TextBox5.Text.Trim, Date) > CType(fechahasta, Date) Then
@@ -70,6 +71,7 @@ Partial Public Class Debitos
                 TextBox3.text = ""
                 Label20.Text = ""
                 TextBox3.Focus()
+                Exit Sub
             End If
 
             If cmdGrabar.Text = "&Grabar" Then
