@@ -187,6 +187,7 @@ Namespace Stock
                     TextBox3.Tag = 0
                     TextBox3.Text = ""
                     TextBox3.Focus()
+                    Exit Sub
                 End If
 
                 Principal.nomImpresora = ""
@@ -209,7 +210,7 @@ Namespace Stock
 
                 End Try
 
-                TextBox4.Text = numSucursalPertenece & Principal.PuntoExpedicion2 & TextBox4.Text.PadLeft(7, "0")
+                If TextBox4.Text <> "" Or cmdGrabar.Text <> "&Grabar" Then TextBox4.Text = numSucursalPertenece & Principal.PuntoExpedicion2 & TextBox4.Text.PadLeft(7, "0")
 
                 Dim Validez As String = Principal.funcion.Descripcion_Tabla("VALIDEZ", "DETPC", " IP = " & Principal.IpMaquina & " And CODSUCURSAL = " & Principal.SucCodigo & " And CODCOMPROBANTE", codcompro, Principal.EmpCodigo)        ' aviso si es que el comprobante expiró
                 If Validez <> "" AndAlso CDate(TextBox5.Text.Trim) > CDate(Validez) Then
@@ -227,6 +228,7 @@ Namespace Stock
                     TextBox3.Text = ""
                     Label20.Text = ""
                     TextBox3.Focus()
+                    Exit Sub
                 End If
 
                 If Me.cmdGrabar.Text = "&Grabar" Then
