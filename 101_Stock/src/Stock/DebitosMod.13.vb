@@ -181,6 +181,7 @@ Namespace Stock
                     TextBox3.Tag = 0
                     TextBox3.Text = ""
                     TextBox3.Focus()
+                    Exit Sub
                 End If
                 nomImpresora = ""
                 Try
@@ -204,7 +205,7 @@ Namespace Stock
                 End Try
 
                 ''ticket
-                TextBox4.Text = numSucursalPertenece & PuntoExpedicion2 & CStr(TextBox4.Text).PadLeft(7, "0")
+                If TextBox4.Text <> "" Or cmdGrabar.Text <> "&Grabar" Then TextBox4.Text = numSucursalPertenece & PuntoExpedicion2 & CStr(TextBox4.Text).PadLeft(7, "0")
                 Dim venc As String
                 venc = funcion.Descripcion_Tabla("VALIDEZ", "DETPC", " IP = " & IpMaquina & " AND CODSUCURSAL = " & SucCodigo & " and CODCOMPROBANTE", codcompro, EmpCodigo)
                 If venc <> "" AndAlso CDate(TextBox5.Text.Trim) > CDate(venc) Then
@@ -219,6 +220,7 @@ Namespace Stock
                     TextBox3.Text = ""
                     Label20.Text = ""
                     TextBox3.Focus()
+                    Exit Sub
                 End If
                 If cmdGrabar.Text = "&Grabar" Then
                     Dim resp As Boolean
