@@ -374,6 +374,7 @@ Partial Public Class VentasConsignacion
             Else
                 Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, EmpCodigo)
                 nomImpresora = ""
+                TextBox4.Text = ""
                 Try
 
                     dr = sentdetpc.Ultimo(TextBox3.Tag, IpMaquina, EmpCodigo, SucCodigo)
@@ -398,6 +399,7 @@ Partial Public Class VentasConsignacion
                     TextBox3.Text = ""
                     Label20.Text = ""
                     TextBox3.Focus()
+                    Exit Sub
 
                 End If
                 If Not (numero >= Val(rango1) And numero <= Val(rango2)) Then
