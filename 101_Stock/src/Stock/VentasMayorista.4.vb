@@ -263,8 +263,10 @@ Partial Public Class VentasMayorista
                     TextBox3.Tag = 0
                     TextBox3.Text = ""
                     TextBox3.Focus()
+                    Exit Sub
                 End If
                 nomImpresora = ""
+                TextBox4.Text = ""
                 Try
                     dr = sentdetpc.Ultimo(codcompro, IpMaquina, EmpCodigo, SucCodigo)
                     Try
@@ -288,13 +290,14 @@ Partial Public Class VentasMayorista
                     End Try
                 Catch ex As Exception
                 End Try
-                TextBox4.Text = TextBox17.Text.Trim & IpMaquina & TextBox4.Text.PadLeft(7, "0"c)
+                If TextBox4.Text <> "" Then TextBox4.Text = TextBox17.Text.Trim & IpMaquina & TextBox4.Text.PadLeft(7, "0"c)
                 If TextBox4.Text = "" Then
                     Mensaje("Debe crear el tipo de comprobante " & numcompro & " en la Maquina " & IpMaquina & " !!!")
                     TextBox3.Tag = 0
                     TextBox3.Text = ""
                     Label20.Text = ""
                     TextBox3.Focus()
+                    Exit Sub
                 End If
                 If cmdGrabar.Text = "&Grabar" Then
                     If sentdetpc.ModificarActivoDetpc(EmpCodigo, SucCodigo, IpMaquina, 0, UsuCodigo, 0) = False Then
