@@ -148,7 +148,7 @@ Partial Public Class VentasPDVnuevo
 
             If codcompro = 0 Then
                 Mensaje("No existe el tipo de comprobante " & numcompro & " para la secuencia !!!")
-                TextBox3.Tag = 0 : TextBox3.Text = "" : TextBox3.Focus()
+                TextBox3.Tag = 0 : TextBox3.Text = "" : TextBox3.Focus() : Exit Sub
             End If
 
             nomImpresora = ""
@@ -171,7 +171,7 @@ Partial Public Class VentasPDVnuevo
             End Try
 
 
-            TextBox4.Text = Principal.NroTimbrado & IpMaquina & TextBox4.Text.PadLeft(7, "0"c)
+            If TextBox4.Text <> "" Or cmdGrabar.Text <> "&Grabar" Then TextBox4.Text = Principal.NroTimbrado & IpMaquina & TextBox4.Text.PadLeft(7, "0"c)
 
             If var = "0" Then
                 Mensaje("Este timbrado no tiene fecha de validez en Rango de Comprobantes, favor verificar...")
@@ -183,7 +183,7 @@ Partial Public Class VentasPDVnuevo
 
                 If TextBox4.Text = "" Then
                     Mensaje("Debe crear el tipo de comprobante " & numcompro & " en la Maquina " & IpMaquina & " !!!")
-                    TextBox3.Tag = 0 : TextBox3.Text = "" : Label20.Text = "" : TextBox3.Focus()
+                    TextBox3.Tag = 0 : TextBox3.Text = "" : Label20.Text = "" : TextBox3.Focus() : Exit Sub
                 End If
 
                 If cmdGrabar.Text = "&Grabar" Then
