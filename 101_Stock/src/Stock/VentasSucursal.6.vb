@@ -231,6 +231,7 @@ Partial Public Class VentasSucursal
                 TextBox3.Tag = 0
                 TextBox3.Text = ""
                 TextBox3.Focus()
+                Exit Sub
             End If
             nomImpresora = ""
             Try
@@ -254,7 +255,7 @@ Partial Public Class VentasSucursal
             Catch
             End Try
 
-            TextBox4.Text = numSucursalPertenece & NroTimbrado & TextBox4.Text.PadLeft(7, "0"c)
+            If TextBox4.Text <> "" Or cmdGrabar.Text <> "&Grabar" Then TextBox4.Text = numSucursalPertenece & NroTimbrado & TextBox4.Text.PadLeft(7, "0"c)
 
 
             salida = funcion.Descripcion_Tabla("CONVERT(VARCHAR(10),VALIDEZ,103)", "DETPC", " IP = " & IpMaquina & " AND CODSUCURSAL = " & SucCodigo & " and CODCOMPROBANTE", codcompro, EmpCodigo)
@@ -276,6 +277,7 @@ Partial Public Class VentasSucursal
                 TextBox3.Text = ""
                 Label20.Text = ""
                 TextBox3.Focus()
+                Exit Sub
             End If
             If Me.cmdGrabar.Text = "&Grabar" Then
                 If Not sentdetpc.ModificarActivoDetpc(EmpCodigo, SucCodigo, IpMaquina, 0, UsuCodigo, 0) Then
