@@ -348,6 +348,7 @@ Partial Public Class VentasPuntoCambio
 
                 'CODIGO PARA TRAER EL NUMERO DE COMPROBANTE ASIGNADO EN LA TABLA DETALLE
                 nomImpresora = ""
+                TextBox4.Text = ""
                 Try
                     dr = sentdetpc.Ultimo(codcompro, IpMaquina, EmpCodigo, TextBox17.Tag)
                     Try
