@@ -251,6 +251,7 @@ Partial Public Class VentasPuntoCambio
                     TextBox3.Focus()
                 End If
                 nomImpresora = ""
+                TextBox4.Text = ""
                 Try
                     dr = sentdetpc.Ultimo(codcompro, IpMaquina, EmpCodigo, TextBox17.Tag)
                     Try
