@@ -65,10 +65,15 @@ Partial Public Class Ventas_modifica
             TxtMoneda28.Focus()
             Exit Sub
         End If
-        ' A new line is numbered one past the current row count. When editing, lineaCobro keeps
+        ' A new line is numbered one past the highest Linea. When editing, lineaCobro keeps
         ' the index of the selected row.
         If modificarFormaCobro = False Then
-            lineaCobro = dtFormaCobro.Rows.Count + 1
+            lineaCobro = 1
+            For Each filaCobro As DataRow In dtFormaCobro.Rows
+                If filaCobro.RowState <> DataRowState.Deleted AndAlso CInt(filaCobro.Item("Linea")) >= lineaCobro Then
+                    lineaCobro = CInt(filaCobro.Item("Linea")) + 1
+                End If
+            Next
         End If
         ' The total below reads cotizacion1 and importeFormaCobro, not the entry boxes. That is
         ' why the values are copied before the type handler runs.
