@@ -567,7 +567,7 @@ Partial Public Class VentaUnif2022
                 TxtTipoventa.Text = 1
             End If
         Else
-            If CmdGrabar.Text = "&Grabar" Or CmdGrabar.Text = "&GrabarMod." Then
+            If CmdGrabar.Enabled And (CmdGrabar.Text = "&Grabar" Or CmdGrabar.Text = "&GrabarMod.") Then
                 If DetVentas.Rows.Count > 0 Then Mensaje("Solo puede definir antes de cargar el detalle...")
             End If
         End If
@@ -581,7 +581,7 @@ Partial Public Class VentaUnif2022
                 TxtTipoventa.Text = 0
             End If
         Else
-            If CmdGrabar.Text = "&Grabar" Or CmdGrabar.Text = "&GrabarMod." Then
+            If CmdGrabar.Enabled And (CmdGrabar.Text = "&Grabar" Or CmdGrabar.Text = "&GrabarMod.") Then
                 If DetVentas.Rows.Count > 0 Then Mensaje("Solo puede definir antes de cargar el detalle...")
             End If
         End If

@@ -988,7 +988,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         Else
 
 
-            If CmdGrabar.Text = "&Grabar" Or CmdGrabar.Text = "&GrabarMod." Then
+            If CmdGrabar.Enabled = True And (CmdGrabar.Text = "&Grabar" Or CmdGrabar.Text = "&GrabarMod.") Then
 
                 If Me.detVentas.Rows.Count > 0 Then
 
@@ -1020,7 +1020,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         Else
 
 
-            If CmdGrabar.Text = "&Grabar" Or CmdGrabar.Text = "&GrabarMod." Then
+            If CmdGrabar.Enabled = True And (CmdGrabar.Text = "&Grabar" Or CmdGrabar.Text = "&GrabarMod.") Then
 
                 If Me.detVentas.Rows.Count > 0 Then
 
