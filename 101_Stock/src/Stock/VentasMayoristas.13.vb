@@ -265,7 +265,8 @@ Partial Public Class VentasMayoristas
             End If
             ' 12-character codes are checked only for products with PESABLE = 1.
             If (TextBox9.Text.Length <> 12 And Resp = 0 And banlong12 = 0) Or (TextBox9.Text.Length = 12 And funcion.Verificar_ValorEntero("PESABLE", "PRODUCTOS", "CODPRODUCTO", Val(TextBox9.Tag), EmpCodigo) = 1) Then
-                ' Example: 25.5 over 5 containers gives 5.1, which must fall within both bounds.
+                ' Example: 25.5 over 5 containers gives 5.1, which must fall within the bounds;
+                ' a maximum of 0 sets no upper bound.
                 PesoPromedio = CDec(TxtMoneda3.Text) / CantidadEnvase
                 If PesoMinimo > 0 Or PesoMaximo > 0 Then
                     If PesoPromedio >= PesoMinimo And (PesoMaximo = 0 Or PesoPromedio <= PesoMaximo) Then
