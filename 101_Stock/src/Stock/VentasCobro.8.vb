@@ -573,6 +573,7 @@ Partial Public Class VentasCobro
             If CDate(TextBox22.Text) < CDate(TextBox5.Text) Then
                 Mensaje("Esta fecha no puede ser menor que la fecha del comprobante")
                 TextBox22.Focus()
+                Exit Sub
             End If
 
             ' Mensaje si no seleccionó cant. de coutas
