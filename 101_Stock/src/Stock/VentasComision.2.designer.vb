@@ -299,6 +299,10 @@ Partial Class VentasComision
         mSumadeComponentesCuota = CDec(TxtMoneda14.Text)
         mIvaTotal = CDec(TxtMoneda12.Text)
 
+        If detCobranza.Rows.Count > 0 And mSumadeComponentesCuota = mIvaTotal Then
+            CargarFormaPago = 3
+        End If
+
         If mSumadeComponentesCuota <> mIvaTotal Then
             Mensaje("la suma de los importes no coinciden con el total de la factura")
             CargarFormaPago = 2
@@ -479,6 +483,7 @@ Partial Class VentasComision
             If CDate(TextBox22.Text) < CDate(TextBox5.Text) Then
                 Mensaje("Esta fecha no puede ser menor que la fecha del comprobante")
                 TextBox22.Focus()
+                Exit Sub
             End If
             If NumericUpDown1.Value < 0 Then
                 Mensaje("No ha definido la cantidad de cuotas")
