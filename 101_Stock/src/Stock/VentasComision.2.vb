@@ -379,11 +379,12 @@ Partial Public Class VentasComision
             Dim precio1 As Decimal = TxtMoneda4.Text
             Dim descuentoLin As Decimal = TxtMoneda29.Text
             ' With ModificaPrecio 2 a price below the list price is replaced by precioventalista,
-            ' but the line amount below is still computed from the price that was typed.
+            ' and the line amount below is computed from that list price.
             If ModificaPrecio = 2 Then
                 If precio1 < precioventalista Then
                     Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                     TxtMoneda4.TextoSQL(precioventalista)
+                    precio1 = precioventalista
                     TxtMoneda4.Focus()
                 End If
             End If
@@ -404,7 +405,11 @@ Partial Public Class VentasComision
                 redondeo = Math.Round(cantidad * (precio1 - precio1 * descuentoLin / 100), canDecimales)
 
             End If
-            cotizacionMP = TxtMoneda1.Text
+            If TxtMoneda1.Text.Length = 0 Then
+                cotizacionMP = 0
+            Else
+                cotizacionMP = TxtMoneda1.Text
+            End If
             Dim pre As Decimal = precio1 * cotizacionMP
             ' A zero exchange rate in TxtMoneda1 also makes pre zero and clears the line.
             If pre <= 0 Then
