@@ -366,12 +366,14 @@ Partial Public Class VentasComision
                             Me.txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             precioX = Me.txtPrecio.Text
                             j = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i).Item("CODLISTA") = codlista And detPrecio.Rows(i).Item("codmoneda") = Me.TextBox6.Tag Then
                             Me.txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             precioX = Me.txtPrecio.Text
                             j = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i).Item("CODLISTA") = codlista And detPrecio.Rows(i).Item("codmoneda") = Me.TextBox15.Tag Then
@@ -382,6 +384,7 @@ Partial Public Class VentasComision
                             Me.txtPrecio.Text = sentFuncion.Ajuste((valorpre * cotizacion2) / cotizacionventadolar, canDecimales)
                             precioX = Me.txtPrecio.Text
                             j = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i).Item("CODLISTA") = codlista And detPrecio.Rows(i).Item("codmoneda") = Me.TextBox16.Tag Then
@@ -392,6 +395,7 @@ Partial Public Class VentasComision
                             Me.txtPrecio.Text = sentFuncion.Ajuste((valorpre * cotizacion2) / cotizacionventadolar, canDecimales)
                             precioX = Me.txtPrecio.Text
                             j = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(i).Item("CODLISTA") = codlista Then
