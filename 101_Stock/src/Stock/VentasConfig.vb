@@ -18,7 +18,7 @@ Partial Public Class VentasConfig
 
     ''' <summary>
     ''' The colours are kept as Color.Name so the closing handler can save them and Configuraciones
-    ''' can read them back with Color.FromName.
+    ''' can read them back with AColor.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TopLeftColor.ColorChanged, _
         BottomRightColor.ColorChanged
@@ -89,10 +89,10 @@ Partial Public Class VentasConfig
 
                 ' configuraciones de los colores
                 If xnode.Attributes.GetNamedItem("key").Value = "VentasConfigColor1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(xnode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(xnode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If xnode.Attributes.GetNamedItem("key").Value = "VentasConfigColor2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(xnode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(xnode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
@@ -439,6 +439,7 @@ Partial Public Class VentasConfig
                 Mensaje("Registro no fue Eliminado")
             End If
         End If
+        frm.Dispose()
     End Sub
     Private Sub LimpiarDataBinds()
         TextBox1.DataBindings.Clear()
@@ -447,6 +448,8 @@ Partial Public Class VentasConfig
         TextBox4.DataBindings.Clear()
         TextBox3.DataBindings.Clear()
         TextBox5.DataBindings.Clear()
+        cbxPresencia.DataBindings.Clear()
+        cbxTipoTransacción.DataBindings.Clear()
     End Sub
     Private Sub AsignarDataBinds(ByVal ds As DataSet)
         LimpiarDataBinds()
