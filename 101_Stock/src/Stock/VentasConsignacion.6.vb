@@ -234,6 +234,7 @@ Partial Public Class VentasConsignacion
                         If costo < precioventalista Then
                             Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                             TxtMoneda4.Text = precioventalista
+                            costo = precioventalista
                             TxtMoneda4.Focus()
                         End If
                     End If
@@ -279,6 +280,7 @@ Partial Public Class VentasConsignacion
                     If costo < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.Text = precioventalista
+                        costo = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
@@ -328,9 +330,10 @@ Partial Public Class VentasConsignacion
         ' The text acts as a state marker. The first block changes it so that the second block
         ' runs in this same call, which clears the fields for the next instalment.
         If textfocus2.Text = "linea" Then
-            agregarNuevaCuota()
-            textfocus2.Text = "agregarcuotas()"
-            textfocus2.Focus()
+            If agregarNuevaCuota() Then
+                textfocus2.Text = "agregarcuotas()"
+                textfocus2.Focus()
+            End If
         End If
 
         If textfocus2.Text = "agregarcuotas()" Then
@@ -483,6 +486,7 @@ Partial Public Class VentasConsignacion
         MakeDataStyleCobranza()
         DgCuotas.DataSource = myDataSet2.tables("detcobranza")
         MakeTotalesCobranza()
+        Return True
     End Function
 
 End Class
