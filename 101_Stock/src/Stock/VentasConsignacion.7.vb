@@ -808,12 +808,14 @@ Partial Public Class VentasConsignacion
                     ModificaPrecio = dr.Item("ModificaPrecio")                          ' 0-No permite modificar el precio ; 1-Permite modificar el precio
                     StockNegativo = dr.Item("StockNegativo")
                 End While
-            Catch
+            Catch ex As Exception
+                Call Mensaje(ex.Message)
             Finally
                 ' Closing in Finally releases the reader even when reading a field fails.
                 dr.Close()
             End Try
-        Catch
+        Catch ex As Exception
+            Call Mensaje(ex.Message)
         End Try
     End Sub
 
