@@ -318,12 +318,17 @@ Partial Public Class VentasConsignacion
         archi = ruta
         archi += "\" & nomreporte & ".rpt"
         Dim newRptDocument As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+        Try
         newRptDocument.Load(archi)
         ruta += "\DsBalance.xsd"
         newRptDocument.SetDataSource(sentinfo.infConsultaVenta(ruta, Principal.EmpCodigo, Principal.EmpDescripcion, TextBox17.Tag, Label31.Text, TextBox3.Text, TextBox4.Text, TextBox6.Tag, Me.Label21.Text, Me.candecimales, Me.detVentas, TextBox2.Text, Me.Label19.Text, TextBox5.Text, Me.Label20.Text, TextBox7.Text, Me.TextBox6.Text, Me.TxtMoneda7.TxtMonedaBase, Me.TxtMoneda8.TxtMonedaBase, Me.TxtMoneda10.TxtMonedaBase, Me.TxtMoneda12.TxtMonedaBase))
         newRptDocument.PrintOptions.PrinterName = Principal.nomImpresora
         ' One copy, not collated. Start and end page 0 print all pages.
         newRptDocument.PrintToPrinter(1, False, 0, 0)
+        Finally
+            newRptDocument.Close()
+            newRptDocument.Dispose()
+        End Try
         ' detVentas is left sorted by Lin after printing.
         detVentas.DefaultView.Sort = "Lin"
     End Sub
