@@ -188,8 +188,8 @@ Partial Public Class VentasCuotas
         ' decimal comma becomes a dot.
         cadena = cadena.Replace(".", "")
         cadena = cadena.Replace(",", ".")
-        ' A divisor of exactly "0" becomes "1" so the price expression does not divide by zero.
-        If cadena = "0" Then
+        ' An empty or zero divisor becomes "1" so the price expression does not divide by zero.
+        If cadena.Trim() = "" OrElse Decimal.Parse(cadena, NumberStyles.Number, CultureInfo.InvariantCulture) = 0 Then
             cadena = "1"
         End If
         Dim calc As String
@@ -286,15 +286,15 @@ Partial Public Class VentasCuotas
                         If detPrecio.Rows(i).Item("codlista") = lista And detPrecio.Rows(i).Item("codmoneda") = TextBox6.Tag And detPrecio.Rows(i).Item("codprioridad") = TextBox14.Tag Then
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             precio_venta = txtPrecio.Text
-                            ' Setting precio to 5 makes the increment below end the Do loop after
-                            ' this pass.
-                            precio = 5
+                            ' Setting precio to 6 skips the later rows of this pass and makes the
+                            ' increment below end the Do loop after this pass.
+                            precio = 6
                         End If
                     Case 2
                         If detPrecio.Rows(i).Item("CODLISTA") = lista And detPrecio.Rows(i).Item("codmoneda") = TextBox6.Tag Then
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             precio_venta = txtPrecio.Text
-                            precio = 5
+                            precio = 6
                         End If
                     Case 3
                         If detPrecio.Rows(i).Item("CODLISTA") = lista And detPrecio.Rows(i).Item("codmoneda") = TextBox15.Tag Then
@@ -305,7 +305,7 @@ Partial Public Class VentasCuotas
                             ' must be non-zero, since Decimal division by zero throws.
                             txtPrecio.Text = sentFuncion.Ajuste((importe * tipoCambio) / multiplicador, canDecimales)
                             precio_venta = txtPrecio.Text
-                            precio = 5
+                            precio = 6
                         End If
                     Case 4
                         If detPrecio.Rows(i).Item("CODLISTA") = lista And detPrecio.Rows(i).Item("codmoneda") = TextBox16.Tag Then
@@ -313,7 +313,7 @@ Partial Public Class VentasCuotas
                             tipoCambio = TxtMoneda24.Text
                             txtPrecio.Text = sentFuncion.Ajuste((importe * tipoCambio) / multiplicador, canDecimales)
                             precio_venta = txtPrecio.Text
-                            precio = 5
+                            precio = 6
                         End If
                     Case 5
                         If detPrecio.Rows(i).Item("CODLISTA") = lista Then
@@ -374,6 +374,7 @@ Partial Public Class VentasCuotas
 
         ' minimafecha ends as the earlier of the pagaré and invoice due dates, taking each only
         ' when its count is above zero. Only the last row's dates and counts are used.
+        minimafecha = ""
         If cuentapagare > 0 Then minimafecha = fechapagare
         If cuentafactura > 0 Then
             If minimafecha <> "" Then
