@@ -124,6 +124,7 @@ Partial Public Class VentasCuotas
                 ' The key kept for each line is Extrae(Codigo, 1, 6). detVentas2 is created again
                 ' on every call.
                 madre = Funcion.Cadenas.Extrae(detVentas.Rows(m - 1)("Codigo"), 1, 6)
+                ban = 0
                 Filas = detVentas2.Rows.Count
                 For f = 1 To Filas
                     madretabla = detVentas2.Rows(f - 1)("Codigo")
