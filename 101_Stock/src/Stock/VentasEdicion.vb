@@ -402,6 +402,7 @@ Partial Public Class Ventas
                             If Variable7 < precioventalista Then
                                 Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                                 TxtMoneda4.Text = precioventalista
+                                Variable7 = precioventalista
                                 TxtMoneda4.Focus()
                             End If
                         End If
@@ -454,6 +455,7 @@ Partial Public Class Ventas
                     If Variable7 < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.Text = precioventalista
+                        Variable7 = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
