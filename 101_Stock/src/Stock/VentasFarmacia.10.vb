@@ -119,6 +119,7 @@ Partial Public Class VentasFarmacia
                     Mensaje("Este producto ya está INACTIVO...")
                     TextBox9.Text = ""
                     TextBox9.Focus()
+                    Exit Sub
                 End If
                 DecimalCotizacionProducto()
                 TxtMoneda18.TextoSQL(TxtMoneda18.Text)
@@ -301,7 +302,7 @@ Partial Public Class VentasFarmacia
             If Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod." Then
 
                 ' A negative price shows the message but does not stop the recalculation.
-                If CDec(TxtMoneda4.Text) < 0 Then
+                If TxtMoneda4.Text.Length > 0 AndAlso CDec(TxtMoneda4.Text) < 0 Then
                     Mensaje("Este producto no tiene existencia en esta Sucursal...Verifique!!!")
                     TxtMoneda4.Focus()
                 End If
