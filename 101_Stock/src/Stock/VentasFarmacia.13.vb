@@ -172,10 +172,10 @@ Partial Public Class VentasFarmacia
                     End If
                 End If
                 If Config.Attributes.GetNamedItem("key").Value = "VentasColor1" Then
-                    TopLeftColor.Color = Color.FromName(Config.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(Config.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If Config.Attributes.GetNamedItem("key").Value = "VentasColor2" Then
-                    BottomRightColor.Color = Color.FromName(Config.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(Config.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -211,7 +211,7 @@ Partial Public Class VentasFarmacia
                 End If
                 If Config.Attributes.GetNamedItem("key").Value = "VentasColor1" Then
                     ' Color1 and Color2 hold the names recorded in ColorChanged, and
-                    ' Configuraciones reads them back with Color.FromName.
+                    ' Configuraciones reads them back with AColor.
                     Config.Attributes.GetNamedItem("value").Value = Color1
                 End If
                 If Config.Attributes.GetNamedItem("key").Value = "VentasColor2" Then
