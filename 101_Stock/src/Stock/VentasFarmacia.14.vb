@@ -140,13 +140,13 @@ Namespace Stock
                 TextBox20.Focus()
             End If
             ' '*' (42) opens the driver search and swallows the key so it never lands in the text.
-            ' The search writes its description to Label41, while Validated writes to Label36.
+            ' The search writes its description to Label36, the same label Validated fills.
             If TeclaAscii = 42 Then
                 Buscar_Tabla_Ultimo("CHOFERES", "DESCHOFER", "CODCHOFER", "NUMCHOFER", "Consulta/Procedimiento", "", "", "", "", "", "", "", "", "", "", "")
                 If Campo_clave_tablas <> 0 Then
                     TextBox23.Tag = Campo_clave_tablas
                     TextBox23.Text = Campo_numero_tablas
-                    Label41.Text = Campo_descripcion_tablas
+                    Label36.Text = Campo_descripcion_tablas
 
                 End If
                 e.Handled = True
@@ -457,6 +457,7 @@ Namespace Stock
             If frmMsg.DialogResult = Windows.Forms.DialogResult.Yes Then
                 'OBTENER EL COMPROBANTE
                 Dim CodComprobante As Long
+                Dim impresoraPedido As String = ""
                 ' A PED voucher type has to exist before a printer can be looked up for it.
                 CodComprobante = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", "PED", EmpCodigo)
                 If CodComprobante = 0 Then
@@ -464,13 +465,12 @@ Namespace Stock
                 Else
                     Try
                         ' If no row is read or the query fails, the errors are swallowed and
-                        ' nomImpresora keeps whatever value it already held, such as a printer
-                        ' chosen earlier for tickets.
+                        ' impresoraPedido stays empty, so the order is not printed.
                         dr = sentdetpc.Ultimo(CodComprobante, IpMaquina, EmpCodigo, SucCodigo)
                         Try
                             ' When several rows come back, the last one read sets the printer.
                             While dr.Read
-                                nomImpresora = dr.Item("impresora")
+                                impresoraPedido = dr.Item("impresora")
                             End While
                         Catch
                         Finally
@@ -480,10 +480,10 @@ Namespace Stock
                     End Try
                 End If
 
-                If nomImpresora = "" Then
+                If impresoraPedido = "" Then
                     Mensaje("No ha seleccionado una impresora")
                 Else
-                    ImpPedido(nomImpresora)
+                    ImpPedido(impresoraPedido)
                 End If
             End If
             frmMsg.Dispose()
