@@ -210,6 +210,7 @@ Partial Public Class VentasFarmacia
                             ' Setting 5 makes the increment below reach 6, so the Do loop ends
                             ' once this pass over the rows finishes.
                             conPrecio = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i)("CODLISTA") = codLista And _
@@ -217,6 +218,7 @@ Partial Public Class VentasFarmacia
                             txtPrecio.Text = detPrecio.Rows(i)("precioventa")
                             PrecioVentaListaPrincipal = txtPrecio.Text
                             conPrecio = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i)("CODLISTA") = codLista And _
@@ -228,6 +230,7 @@ Partial Public Class VentasFarmacia
                             txtPrecio.Text = sentFuncion.Ajuste((precioVentaPro * TasaLista) / TasaPrecio, canDecimales)
                             PrecioVentaListaPrincipal = txtPrecio.Text
                             conPrecio = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i)("CODLISTA") = codLista And _
@@ -237,6 +240,7 @@ Partial Public Class VentasFarmacia
                             txtPrecio.Text = sentFuncion.Ajuste((precioVentaPro * TasaLista) / TasaPrecio, canDecimales)
                             PrecioVentaListaPrincipal = txtPrecio.Text
                             conPrecio = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(i)("CODLISTA") = codLista Then
@@ -280,9 +284,9 @@ Partial Public Class VentasFarmacia
     End Sub
 
     ''' <summary>
-    ''' Returns 0 when the product has no stock record for the branch, or the branch stock
-    ''' otherwise; a result at or above the requested quantity means the caller bills the full
-    ''' request.
+    ''' Returns 0 when the product has no stock record for the branch, the request once a sale
+    ''' above stock is confirmed, or the branch stock otherwise; a result at or above the requested
+    ''' quantity means the caller bills the full request.
     ''' </summary>
     Private Function ValidarCantidad(ByVal codProducto As Long, ByVal codSucursal As Long, ByVal cantidad As Decimal) As Decimal
         dr = sentVentas.Producto_Sucursal(codProducto, codSucursal)
@@ -305,12 +309,14 @@ Partial Public Class VentasFarmacia
             Else
                 If cantidad > StockAsignado Then
                     confirmarVentaMercaderiaSinStock()
-                    ' An empty answer counts as a refusal, same as "NO"; on acceptance the stock
-                    ' figure is still returned.
+                    ' An empty answer counts as a refusal, same as "NO"; on acceptance the requested
+                    ' quantity is returned.
                     If sino = "NO" Or sino = "" Then
                         dr.Close()
                         Return 0
                     End If
+                    dr.Close()
+                    Return cantidad
                 End If
             End If
             dr.Close()
