@@ -148,7 +148,7 @@ Partial Public Class VentasFarmacia
             detVentas.Rows(nrows - 1)("CodProducto") = sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, CType(EmpCodigo, String))
             detVentas.Rows(nrows - 1)("CodMoneda") = sentFuncion.Validar_Tabla("CODMONEDA", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, CType(EmpCodigo, String))
             detVentas.Rows(nrows - 1)("LINEAPEDIDO") = lineaPedido
-            ultimaLinea = 0
+            ultimaLinea = -1
         End If
 
         ' A nonzero lineaPedido marks a line that comes from an order, and those never get support
@@ -237,8 +237,10 @@ Partial Public Class VentasFarmacia
                                     costo = CDec(TxtMoneda4.Text)
                                     If nporcIva = 0 Then
                                         exenta = cantidad * costo
+                                        gravada = 0
                                     Else
                                         gravada = cantidad * costo
+                                        exenta = 0
                                     End If
 
                                     TxtMoneda5.TextoSQL(Math.Round(exenta, canDecimales))
@@ -423,8 +425,8 @@ Partial Public Class VentasFarmacia
             dgDetalle.DataSource = Nothing
         End If
         limpiarDetalle()
-        ' ultimaLinea 0 means no edited row is remembered, so the last row is selected.
-        If ultimaLinea = 0 Then ultimaLinea = detVentas.Rows.Count - 1
+        ' A negative ultimaLinea means no edited row is remembered, so the last row is selected.
+        If ultimaLinea < 0 Then ultimaLinea = detVentas.Rows.Count - 1
         Dim gridLine As New DataGridCell(ultimaLinea, 0)
         dgDetalle.CurrentCell = gridLine
     End Sub
