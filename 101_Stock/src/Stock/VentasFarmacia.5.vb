@@ -202,7 +202,9 @@ Partial Public Class VentasFarmacia
         If Me.Tag = 2 Then
             Dim s As New AccesoAutorizado
             s.ShowDialog()
-            If s.Tag = True Then
+            Dim autorizado As Boolean = (s.Tag = True)
+            s.Dispose()
+            If autorizado Then
 
                 ModuloCodigo = "Ventas"
 
