@@ -21,14 +21,14 @@ Partial Public Class VentasFarmacia
                 Mensaje("Esta venta no se puede eliminar porque ya fue ingresado en Caja")
             ElseIf sentFuncion.Maximo("CODVENTA", "CONVENTAS WHERE CODVENTA = " & Val(TextBox1.Text) & " ") > 0 Then
                 Mensaje("Esta venta no se puede eliminar porque ya fue generado en el Libro de Ventas")
-            ElseIf sentFuncion.Validar_Tabla("CODVENTA", "DOCUMENTOSENTREGADOS", "CODVENTA", TextBox1.Text, EmpCodigo) > 0 Then
+            ElseIf sentFuncion.Validar_Tabla("CODVENTA", "DOCUMENTOSENTREGADOS", "CODVENTA", CStr(Val(TextBox1.Text)), EmpCodigo) > 0 Then
                 Mensaje("Esta venta no se puede eliminar porque fue ingresada en la Planilla de Cobranza/Repartidor")
-            ElseIf sentFuncion.Validar_Tabla("CODVENTA", "DEVOLUCION", "CODVENTA", TextBox1.Text, EmpCodigo) > 0 Then
+            ElseIf sentFuncion.Validar_Tabla("CODVENTA", "DEVOLUCION", "CODVENTA", CStr(Val(TextBox1.Text)), EmpCodigo) > 0 Then
                 Mensaje("Esta venta no se puede eliminar porque tiene una Devolución")
             ElseIf sentFuncion.Validar_Tabla("F.CODVENTA",
                                              "FORMVENTAAJUSTE F",
                                              " EXISTS (SELECT CODASIENTO FROM MOVIASIENTOMOVI WHERE CODAJUSTE = F.CODAJUSTE) AND F.CODVENTA",
-                                             TextBox1.Text & "' --", EmpCodigo) > 0 Then
+                                             Val(TextBox1.Text) & "' --", EmpCodigo) > 0 Then
                 Mensaje("Esta venta no se puede eliminar porque el ajuste generado está integrado")
 
             ElseIf sentFuncion.Maximo("v.CODVENTA", "VENTAS v " &
@@ -90,7 +90,7 @@ Partial Public Class VentasFarmacia
         file = New System.IO.FileInfo(ultPath & "\ElriVo_HMS.exe")
         Dim CodCliente As Integer = CInt(TextBox2.Tag)
         Dim NumFactura As Integer = CInt(TextBox1.Text)
-        Dim por_consola As String = file.FullName
+        Dim por_consola As String = """" & file.FullName & """"
         por_consola = por_consola.Trim & " "
         'codigo de cliente
         por_consola = por_consola & funcion.ExecuteScalar("select isnull(rtrim(numcliente),'NULL') as CODIGO from clientes where codcliente = " & CodCliente).Replace(" ", "_")
