@@ -120,9 +120,8 @@ Partial Public Class VentasFarmacia
         cuentacuota = 0
         CargaFacturaCobrar()
 
-        ' This reads RadioButton1 as it stood before this sale's instalment count is applied
-        ' below.
-        If Me.RadioButton1.Checked = True Then
+        ' A sale with no instalment rows is a cash sale, as the radio selection below also shows.
+        If cuentacuota = 0 Then
             Dim cobrado As String = Principal.funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & CLng(Val(Me.TextBox1.Text)) & "----", "", Principal.EmpCodigo)
             If CDbl(cobrado) > 0 Then
                 limpiarFormaCobro()
@@ -554,8 +553,8 @@ Partial Public Class VentasFarmacia
     End Sub
     Private Sub TextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
         Dim Key As Short = Asc(e.KeyChar)
-        ' The slash goes into TextBox5, whichever of the two boxes has the key.
-        If Key <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        ' The slash goes into TextBox5 only when TextBox5 itself has the key.
+        If Key <> 8 And TextBox5.Focused And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
             TextBox5.AppendText("/")
         End If
         If Key = 13 Then
