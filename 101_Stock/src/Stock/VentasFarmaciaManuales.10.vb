@@ -51,6 +51,7 @@ Partial Public Class VentasFarmaciaManuales
                     End If
                     'Buscamos el mismo codigo de producto en el datagrid
                     Dim K As Integer
+                    Dim esBonificacion As Boolean = False
                     ' A repeated product code on a new line is handled by bonificacion(). A "NO"
                     ' or empty answer drops the entry. Otherwise the repeat becomes a 100%
                     ' discount line.
@@ -70,6 +71,7 @@ Partial Public Class VentasFarmaciaManuales
                                 Exit Sub
                             Else
                                 TxtMoneda29.Text = 100
+                                esBonificacion = True
                             End If
                             Exit For
                         End If
@@ -110,6 +112,7 @@ Partial Public Class VentasFarmaciaManuales
                         Mensaje("Este producto ya está INACTIVO...")
                         TextBox9.Text = ""
                         TextBox9.Focus()
+                        Exit Sub
                     End If
 
 
@@ -159,6 +162,7 @@ Partial Public Class VentasFarmaciaManuales
                     ' when it was added above. The ModificaPrecio = 2 checks compare against this
                     ' value.
                     precioventalista = CDec(TxtMoneda4.Text)
+                    If EstadoDetalle <> 0 Then TxtMoneda4.TextoSQL(pvente)
                     ' An empty cost is set to 0 so CDec does not fail on "".
                     If TxtMoneda18.Text = "" Then TxtMoneda18.Text = 0
                     ultimocosto = CDec(TxtMoneda18.Text)
@@ -199,12 +203,16 @@ Partial Public Class VentasFarmaciaManuales
                                 Mensaje("Este producto no tiene existencia en esta Sucursal...Verifique!!!")
                                 limpiarDetalle()
                                 TextBox9.Focus()
+                                dr.Close()
+                                Exit Sub
                             Else
                                 If CDbl(TxtMoneda3.Text) > cantidad And StockNegativo = 0 Then
 
                                     Mensaje("Este producto no tiene sufuciciente existencia en esta Sucursal...Verifique!!!")
                                     limpiarDetalle()
                                     TextBox9.Focus()
+                                    dr.Close()
+                                    Exit Sub
                                 End If
                             End If
                         Loop
@@ -287,6 +295,7 @@ Partial Public Class VentasFarmaciaManuales
                         End If
                     End If
 
+                    If esBonificacion Then TxtMoneda29.Text = 100
                     TxtMoneda30.Text = comision
 
                     TxtMoneda29.TextoSQL(TxtMoneda29.Text)
@@ -308,6 +317,7 @@ Partial Public Class VentasFarmaciaManuales
     Private Sub txtmoneda4_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMoneda4.Validated
         If Me.cmdGrabar.Enabled Then
             If Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod." Then
+                If TxtMoneda4.Text.Length = 0 Then TxtMoneda4.Text = 0
                 If CDec(TxtMoneda4.Text) < 0 Then
                     Mensaje("Este producto no tiene existencia en esta Sucursal...Verifique!!!")
                     TxtMoneda4.Focus()
