@@ -231,6 +231,7 @@ Partial Public Class VentasFarmaciaManuales
     End Sub
 
     Private Sub btAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAceptar.Click
+        Me.CargarFormaPago = 3
         Dim cuenta As Integer
         cuenta = Me.detCobranza.Rows.Count
         If Me.detCobranza.Rows.Count = 0 Then
@@ -243,7 +244,7 @@ Partial Public Class VentasFarmaciaManuales
         Dim total As Decimal
         totalCuotas = TxtMoneda14.Text
         total = TxtMoneda12.Text
-        ' Both failed checks set CargarFormaPago to 2, and neither check sets it back to 3. Only a
+        ' Each click starts from 3, and either failed check sets CargarFormaPago to 2. Only a
         ' value of 3 closes the panel, so it stays open after any mismatch.
         If totalCuotas <> total Then
             Mensaje("la suma de los importes no coinciden con el total de la factura")
@@ -403,7 +404,7 @@ Partial Public Class VentasFarmaciaManuales
                 cierre = funcion.Descripcion_Tabla("CONVERT(VARCHAR(10),VALIDEZ,103)", "DETPC", " IP = " & IpMaquina & " AND CODSUCURSAL = " & txtNumSucursal.Tag & " and CODCOMPROBANTE", TextBox3.Tag, EmpCodigo)
                 ' A result of "0" is treated as no validity date defined for this voucher type.
                 If cierre <> "0" Then
-                    If CDate(Me.TextBox5.Text.Trim) > CDate(cierre) And cierre <> "" Then
+                    If cierre <> "" AndAlso IsDate(Me.TextBox5.Text.Trim) AndAlso CDate(Me.TextBox5.Text.Trim) > CDate(cierre) Then
                         MsgBox("La fecha del Numero de Timbrado de este comprobante ha pasado su fecha de validez, " & vbCrLf & " favor verificar el mismo", MsgBoxStyle.Critical, "ATENCIÓN")
                         ' An expired stamp clears the invoice number and sends the user back to
                         ' the voucher type.
