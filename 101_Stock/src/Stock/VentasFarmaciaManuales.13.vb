@@ -461,6 +461,8 @@ Partial Public Class VentasFarmaciaManuales
         formp.PrintOptions.PrinterName = nomImpresora
         ' One copy, not collated. A start and end page of 0 print every page.
         formp.PrintToPrinter(1, False, 0, 0)
+        formp.Close()
+        formp.Dispose()
 
     End Sub
 
