@@ -476,20 +476,23 @@ Partial Public Class VentasFarmaciaManuales
         If fmen.DialogResult = Windows.Forms.DialogResult.Yes Then
 
             ' The order is printed with the PED voucher type, which must exist for this company.
+            Dim impresoraPedido As String = ""
             Dim coti As Long = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", "PED", EmpCodigo)
             If coti = 0 Then
                 Mensaje("Debe tener el tipo de comprobante PED - PEDIDO asignado a una impresora y para su máquina...")
+                fmen.Dispose()
+                Exit Sub
             Else
 
                 Try
                     ' The printer comes from the DETPC row for the PED type, this machine's IP and
                     ' this branch. If several rows come back, the last one read wins.
                     dr = sentdetpc.Ultimo(coti, IpMaquina, EmpCodigo, SucCodigo)
-                    ' Read errors are dropped. If no row is read, nomImpresora keeps whatever
-                    ' value it held before this call.
+                    ' Read errors are dropped. If no row is read, impresoraPedido stays empty, so
+                    ' the order is not printed.
                     Try
                         While dr.Read
-                            nomImpresora = dr.Item("impresora")
+                            impresoraPedido = dr.Item("impresora")
                         End While
                     Catch ex As Exception
                     Finally
@@ -500,12 +503,11 @@ Partial Public Class VentasFarmaciaManuales
 
             End If
 
-            ' This check also runs when the PED type does not exist, using whatever nomImpresora
-            ' already held.
-            If nomImpresora = "" Then
+            ' This check only runs when the PED type exists.
+            If impresoraPedido = "" Then
                 Mensaje("No ha seleccionado una impresora")
             Else
-                ImpPedido(nomImpresora)
+                ImpPedido(impresoraPedido)
 
             End If
         End If
