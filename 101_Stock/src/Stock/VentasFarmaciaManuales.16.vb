@@ -318,6 +318,7 @@ Partial Public Class VentasFarmaciaManuales
                             txtPrecio.Text = detPrecio.Rows(I).Item("precioventa")
                             nPrecioVenta = txtPrecio.Text
                             CantidadPrecio = 5
+                            Exit For
                         End If
 
                     Case 2
@@ -325,6 +326,7 @@ Partial Public Class VentasFarmaciaManuales
                             txtPrecio.Text = detPrecio.Rows(I).Item("precioventa")
                             nPrecioVenta = txtPrecio.Text
                             CantidadPrecio = 5
+                            Exit For
                         End If
 
                     Case 3
@@ -338,6 +340,7 @@ Partial Public Class VentasFarmaciaManuales
                             txtPrecio.Text = sentFuncion.Ajuste(((nPrecioProducto * cotizacionOrigen) / cotizacionProducto), canDecimales)
                             nPrecioVenta = txtPrecio.Text
                             CantidadPrecio = 5
+                            Exit For
                         End If
 
                     Case 4
@@ -347,6 +350,7 @@ Partial Public Class VentasFarmaciaManuales
                             txtPrecio.Text = sentFuncion.Ajuste(((nPrecioProducto * cotizacionOrigen) / cotizacionProducto), canDecimales)
                             nPrecioVenta = txtPrecio.Text
                             CantidadPrecio = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(I).Item("CODLISTA") = codLista Then
