@@ -12,6 +12,7 @@ Partial Public Class VentasFarmaciaManuales
         ' request of 3 returns 10.
         dr = sentVentas.Producto_Sucursal(codProducto, codSucursal)
         If Not dr.HasRows Then
+            dr.Close()
             Return 0
         End If
         dr.Read()
