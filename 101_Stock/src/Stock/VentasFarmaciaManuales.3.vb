@@ -81,10 +81,10 @@ Partial Public Class VentasFarmaciaManuales
         ' with zero.
         If TxtMoneda6.Text = 0 And Not porc = 100 Or cre = 0 Then
 
-            ' This uses porc as entered, while descuento, PorDesc and Descuento use the capped
-            ' porcaux. Example: 3 units at 1000 with porc 10 and canDecimales 0 gives 100 off per
+            ' This uses the capped porcaux, like descuento, PorDesc and Descuento. Example: 3 units
+            ' at 1000 with porc 10 and canDecimales 0 gives 100 off per
             ' unit and exenta = 3 * 900 = 2700.
-            exenta = System.Math.Round((cantidad * (precio - (System.Math.Round((((precio * porc) / 100)), canDecimales)))), canDecimales)
+            exenta = System.Math.Round((cantidad * (precio - (System.Math.Round((((precio * porcaux) / 100)), canDecimales)))), canDecimales)
             gravada = 0
             iva = 0
             If precioventa = 0 Then
@@ -93,7 +93,7 @@ Partial Public Class VentasFarmaciaManuales
         Else
 
             exenta = 0
-            gravada = System.Math.Round((cantidad * (precio - (System.Math.Round((((precio * porc) / 100)), canDecimales)))), canDecimales)
+            gravada = System.Math.Round((cantidad * (precio - (System.Math.Round((((precio * porcaux) / 100)), canDecimales)))), canDecimales)
             If precioventa = 0 Then
                 precioventa = precio - descuento
             End If
@@ -141,7 +141,7 @@ Partial Public Class VentasFarmaciaManuales
             detVentas.Rows(Linea - 1)("CodMoneda") = sentFuncion.Validar_Tabla("CODMONEDA", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo)
             detVentas.Rows(Linea - 1)("LINEAPEDIDO") = lineaPedido
 
-            ' agregarDetalle treats ultimaLinea = 0 as "move the cursor to the last row".
+            ' agregarDetalle moves the cursor to this row after an edit.
             ultimaLinea = Linea - 1
 
             Linea = 0
@@ -269,7 +269,9 @@ Partial Public Class VentasFarmaciaManuales
 
                                     If poriva = 0 Then
                                         exenta = cantidad * precio
+                                        gravada = 0
                                     Else
+                                        exenta = 0
                                         gravada = cantidad * precio
                                     End If
 
@@ -468,6 +470,7 @@ Partial Public Class VentasFarmaciaManuales
             Exit Sub
         End If
 
+        Dim editando As Boolean = (EstadoDetalle = 2)
         MakeDataSet(0)
         MakeDataStyle()
         ' MakeDataSet adds detVentas to myDataSet on first use, so it must run before this lookup
@@ -487,7 +490,7 @@ Partial Public Class VentasFarmaciaManuales
 
         ' After an edit, ultimaLinea holds the edited row's index. Otherwise the cursor moves to
         ' the new last row.
-        If ultimaLinea = 0 Then
+        If Not editando Then
             ultimaLinea = detVentas.Rows.Count - 1
         End If
 
