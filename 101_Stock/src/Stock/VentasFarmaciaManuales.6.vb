@@ -427,9 +427,9 @@ Partial Public Class VentasFarmaciaManuales
 
         CargaFacturaCobrar()
 
-        ' At this point RadioButton1 still holds the state set while the previous sale was shown;
-        ' it is updated only after this block.
-        If RadioButton1.Checked = True Then
+        ' The count just loaded for this sale decides whether payment forms apply; the option
+        ' buttons are updated only after this block.
+        If cuentacuota = 0 Then
             Dim codigo As String = Principal.funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & Val(TextBox1.Text) & "----", "", "" & Principal.EmpCodigo)
             If codigo > 0 Then
                 limpiarFormaCobro()
