@@ -142,12 +142,12 @@ Partial Public Class VentasFarmaciaManuales
         ' CargaFacturaCobrar adds to cuentacuota without resetting it, so the reset just above
         ' must stay before this call or counts carry over between records.
         Call CargaFacturaCobrar()
-        ' At this point RadioButton1 still holds the state from the previous record; the payment
-        ' form is loaded only in that case.
-        If RadioButton1.Checked = True Then
+        ' The payment form is loaded only for a cash sale, that is, when this record has no
+        ' instalment rows.
+        If cuentacuota = 0 Then
             Dim vas12 As String
             vas12 = Funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & Val(TextBox1.Text) & "----", "", EmpCodigo)
-            If vas12 > 0 Then
+            If Val(vas12) > 0 Then
                 limpiarFormaCobro()
                 CargarFormaDeCobro(vas12)
             Else
@@ -219,9 +219,8 @@ Partial Public Class VentasFarmaciaManuales
 
                 cantidadVentas = TxtMoneda3.Text
                 TxtMoneda4.TextoSQL(dr("PRECIOVENTABRUTO"))
-                ' Val reads only a dot as decimal separator and stops at the first other
-                ' character, while the quantity above uses the culture-aware conversion.
-                precioc = Val(TxtMoneda4.Text)
+                ' The price uses the same culture-aware conversion as the quantity above.
+                precioc = CDec(TxtMoneda4.Text)
 
                 ' A line with IVA above zero puts its amount in TxtMoneda6 and 0 in TxtMoneda5,
                 ' otherwise the reverse; e.g. 3 units at 1500 give 4500 in one box and 0 in the
@@ -589,7 +588,7 @@ Partial Public Class VentasFarmaciaManuales
     Private Sub TextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
         Dim Asci As Short = Asc(e.KeyChar)
 
-        If Asci <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        If Asci <> 8 And TextBox5.Focused And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
             TextBox5.AppendText("/")
         End If
         If Asci = 13 Then
