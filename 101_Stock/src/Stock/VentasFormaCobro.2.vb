@@ -374,7 +374,7 @@ Partial Public Class VentasFormaCobro
         Dim s As DataRow = dtCheque.Rows.Find(detFormaCobro.Rows(lineaCobro)("LINEA"))
         TextBox30.Tag = s("CodBanco")
         TextBox30.Text = sentFuncion.Descripcion_Tabla("NUMBANCO", "BANCO", "CODBANCO", TextBox30.Tag, Principal.EmpCodigo)
-        Label55.Text = s("Banco")
+        Label67.Text = s("Banco")
         TextBox27.Text = s("Numero")
         TextBox26.Text = s("Librador")
         TextBox28.Text = s("Vencimiento")
@@ -490,8 +490,8 @@ Partial Public Class VentasFormaCobro
         Dim i As Integer
         For i = 0 To dtTarjeta.Rows.Count - 1
             ' A card counts as a duplicate when both the card code and the number match an
-            ' existing row.
-            If CodTarjeta = dtTarjeta.Rows(i)("CodTarjeta") Then
+            ' existing row. While editing, the card of the edited line is skipped.
+            If (Not modificarTarjeta OrElse detFormaCobro.Rows(lineaCobro)("LINEA") <> dtTarjeta.Rows(i)("Linea")) AndAlso CodTarjeta = dtTarjeta.Rows(i)("CodTarjeta") Then
                 If Tarjeta = dtTarjeta.Rows(i)("Numero") Then
                     TabControl1.SelectedTab = TabPage4
                     Principal.Mensaje("Ya ha ingresado esta Tarjeta", WinPopup1) : aceptar = False : TextBox31.Focus()
