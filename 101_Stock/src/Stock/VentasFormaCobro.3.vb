@@ -151,7 +151,10 @@ Partial Public Class VentasFormaCobro
                 End If
             Next
             LimpiarNotaCredito()
+            Dim lineaIndice As Integer = Me.lineaCobro
+            If modificarFormaCobro = True And modificarNotaCredito = False Then Me.lineaCobro = detFormaCobro.Rows(lineaIndice).Item("LINEA")
             MakeDatasetNotaCredito()
+            Me.lineaCobro = lineaIndice
             MakeStyleNotaCredito()
             MostrarDataGridFormaPago()
         End If
@@ -192,6 +195,7 @@ Partial Public Class VentasFormaCobro
 
     Private Sub dgFormaPago_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dgFormaPago.MouseUp
         Dim linea As Integer
+        Dim importeAnterior As Decimal
         ' With modificar = 0 the payment lines are read-only, so a click only moves focus.
         If modificar = 0 Then
             cmdAceptar.Focus()
@@ -209,6 +213,7 @@ Partial Public Class VentasFormaCobro
             ' The previous line is saved so the Catch can restore it. A click outside the data
             ' rows gives a row index that makes the Rows lookup throw.
             linea = lineaCobro
+            importeAnterior = importeIngresado
             lineaCobro = hti.Row
             dgFormaPago.Select(hti.Row)
             modificarFormaCobro = True
@@ -265,6 +270,9 @@ Partial Public Class VentasFormaCobro
             cmdEliminaFormaPago.Enabled = True
         Catch ex As Exception
             lineaCobro = linea
+            importeIngresado = importeAnterior
+            modificarFormaCobro = False
+            CalcularVuelto()
         Finally
             TextBox5.Focus()
         End Try
