@@ -355,9 +355,8 @@ Partial Public Class VentasFormaCobro
         Else
             aux = TxtMonedaC1.Text
             importeAuxiliar = diferencia * aux
-            ' TxtMoneda36 must hold a non-zero number. Zero makes the Decimal division throw, and
-            ' empty text fails the conversion to Decimal.
-            aux = TxtMoneda36.Text
+            ' Empty, unreadable or zero text in TxtMoneda36 leaves the amount unconverted.
+            If Not Decimal.TryParse(TxtMoneda36.Text, aux) OrElse aux = 0 Then Exit Sub
             TxtMoneda32.Text = Math.Round(importeAuxiliar / aux, canDecimalesFormaCobro)
         End If
         TxtMoneda32.TextoSQL(TxtMoneda32.Text)
@@ -432,8 +431,8 @@ Partial Public Class VentasFormaCobro
     End Sub
 
     Private Sub MonedaCotizacionPago()
-        ' Errors are swallowed. An empty TxtMoneda36 afterwards is the only sign that no quote
-        ' exists for Fecha1.
+        ' Errors are swallowed and clear both quote boxes. An empty TxtMoneda36 afterwards is the
+        ' only sign that no quote exists for Fecha1.
         Try
             Dim ds As New DataSet
             ds = sentFuncion.Moneda_Cotizacion(EmpCodigo, TextBox24.Tag, Fecha1.FechaCadena)
@@ -448,6 +447,8 @@ Partial Public Class VentasFormaCobro
             TxtMoneda36.TextoSQL(TxtMoneda36.Text)
             TxtMoneda34.TextoSQL(TxtMoneda34.Text)
         Catch
+            TxtMoneda36.DataBindings.Clear() : TxtMoneda34.DataBindings.Clear()
+            TxtMoneda36.Text = "" : TxtMoneda34.Text = ""
         Finally
             If TxtMoneda36.Text.Length = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & Fecha1.FechaCadena & " , por favor ingrese una", WinPopup1)
