@@ -62,6 +62,11 @@ Partial Public Class VentasLX
                 ' An empty quantity becomes "0" so the later Decimal conversions of TxtMoneda3 do
                 ' not raise InvalidCastException.
                 If CType(Me.TxtMoneda3, TextBox).Text.Length = 0 Then CType(Me.TxtMoneda3, TextBox).Text = 0
+                If EstadoDetalle = 0 Then
+                    sumador = 1
+                Else
+                    sumador = CType(Me.TxtMoneda3, TextBox).Text
+                End If
                 dr = sentVentas.Producto_Sucursal(Val(TextBox9.Tag), sucursal)
                 actualizar = sentFuncion.Validar_Tabla("ACTUALIZARSTOCK", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo, "")
                 If dr.HasRows Then
@@ -92,6 +97,8 @@ Partial Public Class VentasLX
                                     agregarNuevoDetalle()
                                     TextBox9.Focus()
                                     MsgBox(men, MsgBoxStyle.Critical, "Ventas")
+                                    dr.Close()
+                                    Exit Sub
                                 End If
                             End If
                         End If
@@ -405,6 +412,7 @@ Partial Public Class VentasLX
                     If precioingresado < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.TextoSQL(precioventalista)
+                        precioingresado = precioventalista
                         CType(Me.TxtMoneda4, TextBox).Focus()
                     End If
                 End If
