@@ -18,9 +18,14 @@ Partial Public Class VentasLX
     ''' </summary>
     Private Sub textfocus2_GotFocus(sender As Object, e As EventArgs) Handles textfocus2.GotFocus
         If textfocus2.Text = "linea" Then
+            Dim cuotaValida As Boolean = TxtMoneda13.Text.Length > 0 AndAlso TextBox25.Text.Length > 0
             agregarNuevaCuota()
-            textfocus2.Text = "agregarcuotas()"
-            textfocus2.Focus()
+            If cuotaValida Then
+                textfocus2.Text = "agregarcuotas()"
+                textfocus2.Focus()
+            Else
+                textfocus2.Text = ""
+            End If
         End If
         If textfocus2.Text = "agregarcuotas()" Then
             agregarcuotas()
@@ -312,7 +317,7 @@ Partial Public Class VentasLX
                 ' result of 0 means that user lacks the AUTORIZAR option. On refusal focus stays
                 ' on the count.
                 If Val(NumericUpDown1.Text) > 1 Then
-                    Dim SS As New AccesoAutorizado()
+                    Using SS As New AccesoAutorizado()
                     SS.ShowDialog()
 
                     If SS.Tag = True Then
@@ -331,6 +336,7 @@ Partial Public Class VentasLX
                         Me.NumericUpDown1.Focus()
                         Exit Sub
                     End If
+                    End Using
                 Else
                     Me.TextBox26.Focus()
                 End If
@@ -393,6 +399,7 @@ Partial Public Class VentasLX
         Dim importec As Decimal
         Dim importecc As Decimal
         NumReg = detCobranza.Rows.Count
+        CargarFormaPago = 3
         ' Both checks run, and either one sets CargarFormaPago to 2, which keeps the panel open.
         ' Only 3 closes it.
         If detCobranza.Rows.Count = 0 Then
@@ -445,8 +452,8 @@ Partial Public Class VentasLX
                 Me.total = 0
                 Dim cotiz1 As Decimal
                 Dim imp As Decimal
-                cotiz1 = Val(TxtMoneda1.Text)
-                imp = Val(TxtMoneda12.Text)
+                Decimal.TryParse(TxtMoneda1.Text, cotiz1)
+                Decimal.TryParse(TxtMoneda12.Text, imp)
                 Me.total = Me.totalsaldo + (imp * cotiz1)
                 Me.dif = Math.Round((Me.total - Me.LimiteCredito), Me.canDecimales)
                 If Me.total > Me.LimiteCredito Then
@@ -604,10 +611,11 @@ Partial Public Class VentasLX
         End If
         If IsDate(TextBox22.Text) = True Then
             ' The first due date may not fall before the invoice date in TextBox5, and any valid
-            ' date regenerates all instalments.
+            ' date not before it regenerates all instalments.
             If CDate(TextBox22.Text) < CDate(TextBox5.Text) Then
                 Mensaje("Esta fecha no puede ser menor que la fecha del comprobante")
                 TextBox22.Focus()
+                Exit Sub
             End If
             If NumericUpDown1.Value < 0 Then
                 Mensaje("No ha definido la cantidad de cuotas")
