@@ -157,12 +157,14 @@ Partial Public Class VentasLX
                             ' Setting pos to 5 makes the While end after this pass, since pos
                             ' becomes 6.
                             pos = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(c).Item("CODLISTA") = codigolista And detPrecio.Rows(c).Item("codmoneda") = TextBox6.Tag Then
                             txtPrecio.Text = detPrecio.Rows(c).Item("precioventa")
                             deprecio = CDec(txtPrecio.Text)
                             pos = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(c).Item("CODLISTA") = codigolista And detPrecio.Rows(c).Item("codmoneda") = TextBox15.Tag Then
@@ -174,6 +176,7 @@ Partial Public Class VentasLX
                             txtPrecio.Text = sentFuncion.Ajuste((costoiva * valor1) / valor, canDecimales)
                             deprecio = CDec(txtPrecio.Text)
                             pos = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(c).Item("CODLISTA") = codigolista And detPrecio.Rows(c).Item("codmoneda") = TextBox16.Tag Then
@@ -182,6 +185,7 @@ Partial Public Class VentasLX
                             txtPrecio.Text = sentFuncion.Ajuste((costoiva * valor1) / valor, canDecimales)
                             deprecio = CDec(txtPrecio.Text)
                             pos = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(c).Item("CODLISTA") = codigolista Then
