@@ -292,10 +292,15 @@ Partial Public Class VentasLX
         ' what prints.
         Pedido.ShowDialog()
         Pedido.Dispose()
-        reporte.SetDataSource(MyInforme.ImpRemision(carpeta, EmpCodigo, EmpDescripcion, SucCodigo, SucDescripcion, TextBox1.Text, canDecimales, detRemision))
+        Try
+            reporte.SetDataSource(MyInforme.ImpRemision(carpeta, EmpCodigo, EmpDescripcion, SucCodigo, SucDescripcion, TextBox1.Text, canDecimales, detRemision))
 
-        reporte.PrintOptions.PrinterName = nomImpresora
-        reporte.PrintToPrinter(1, False, 0, 0)
+            reporte.PrintOptions.PrinterName = nomImpresora
+            reporte.PrintToPrinter(1, False, 0, 0)
+        Finally
+            reporte.Close()
+            reporte.Dispose()
+        End Try
 
     End Sub
 
