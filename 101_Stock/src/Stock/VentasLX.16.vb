@@ -42,9 +42,9 @@ Partial Public Class VentasLX
                     cantidadPedido = pendiente
                 End If
 
-                ' Rows without enough stock are left out of the invoice; the loop goes on with the
-                ' next row.
-                If cant < cantidadPedido Then
+                ' When negative stock is not allowed, rows without enough stock are left out of the
+                ' invoice; the loop goes on with the next row.
+                If StockNegativo = 0 And cant < cantidadPedido Then
                     nombreProducto = Principal.funcion.Descripcion_Tabla("DESPRODUCTO", "PRODUCTOS", "CODPRODUCTO", detallePedido.Rows(i).Item("CODPRODUCTO"), Principal.EmpCodigo)
                     MsgBox("El producto " & nombreProducto & " no tiene stock suficiente.")
                     Continue For
@@ -245,8 +245,8 @@ Partial Public Class VentasLX
 
         ' Passes set the match priority: 1 needs list, TextBox6 currency and TextBox14 priority; 2
         ' needs list and TextBox6 currency; 3 and 4 take the list in the TextBox15 or TextBox16
-        ' currency and convert it; 5 takes any row of the list and converts it. Assigning j = 5
-        ' ends the outer loop only after the current pass over all rows finishes.
+        ' currency and convert it; 5 takes any row of the list and converts it. In passes 1 to 4,
+        ' a match assigns j = 5 and leaves the pass, which ends the outer loop.
         For j = 1 To 5
 
             For i = 0 To detPrecio.Rows.Count - 1
@@ -266,12 +266,14 @@ Partial Public Class VentasLX
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             ListaProductoPrecio = txtPrecio.Text
                             j = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i).Item("CODLISTA") = codLista And detPrecio.Rows(i).Item("codmoneda") = TextBox6.Tag Then
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             ListaProductoPrecio = txtPrecio.Text
                             j = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i).Item("CODLISTA") = codLista And detPrecio.Rows(i).Item("codmoneda") = TextBox15.Tag Then
@@ -282,6 +284,7 @@ Partial Public Class VentasLX
                             txtPrecio.Text = sentFuncion.Ajuste(PrecioVentaProductoPrecio * CotizacionBaseProducto / TasaCotizacion, canDecimales)
                             ListaProductoPrecio = txtPrecio.Text
                             j = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i).Item("CODLISTA") = codLista And detPrecio.Rows(i).Item("codmoneda") = TextBox16.Tag Then
@@ -290,6 +293,7 @@ Partial Public Class VentasLX
                             txtPrecio.Text = sentFuncion.Ajuste(PrecioVentaProductoPrecio * CotizacionBaseProducto / TasaCotizacion, canDecimales)
                             ListaProductoPrecio = txtPrecio.Text
                             j = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(i).Item("CODLISTA") = codLista Then
@@ -384,6 +388,7 @@ Partial Public Class VentasLX
         End If
         Principal.generaremision = 0
         remision.Dispose()
+        mensaje.Dispose()
     End Sub
 
 End Class
