@@ -67,6 +67,7 @@ Namespace Stock
             Else
                 ' No detail rows counts as pending, so Remision still runs for a sale with nothing
                 ' recorded.
+                dr.Close()
                 todoentregado = False
             End If
             'SI HAY DIFERENCIA NOS QUEDA PENDIENTE ENTREGAR ALGO EN LA REMISION QUE SE EMITE
@@ -314,9 +315,9 @@ Namespace Stock
                 ' exceed the branch stock.
                 If StockNegativo = 0 Then
                     If Existencias <= 0 Then
-                        MsgBox("Este producto no tiene existencia en esta Sucursal...Verifique!!!") : TextBox9.Focus() : Exit Sub
+                        MsgBox("Este producto no tiene existencia en esta Sucursal...Verifique!!!") : dr.Close() : TextBox9.Focus() : Exit Sub
                     ElseIf TxtMoneda3.Text > Existencias Then
-                        MsgBox("Este producto no tiene suficiente existencia en esta Sucursal...Verifique!!!") : TextBox9.Focus() : Exit Sub
+                        MsgBox("Este producto no tiene suficiente existencia en esta Sucursal...Verifique!!!") : dr.Close() : TextBox9.Focus() : Exit Sub
                     End If
                 End If
             End While
