@@ -168,8 +168,8 @@ Partial Public Class VentasLX
             detVentas.Rows(filas - 1).Item("suc") = TextBox27.Text
             detVentas.Rows(filas - 1).Item("CantAuto") = TxtMoneda38.Text
             detVentas.Rows(filas - 1).Item("AutoPor") = TextBox30.Text
-            ' Zero tells agregarDetalle to put the grid cursor on the last row.
-            ultimaLinea = 0
+            ' Minus one tells agregarDetalle to put the grid cursor on the last row.
+            ultimaLinea = -1
         End If
         MakeTotales()
     End Sub
@@ -362,11 +362,13 @@ Partial Public Class VentasLX
                 Mensaje("Esta linea generara una Transferencia!!!")
 
             Else
-                ' The line is still added after this message. nrotran is left empty.
+                ' The line is not added after this message. nrotran is left empty.
                 nrotran = ""
                 men = "Esta linea generará una transferencia y necesita un rango de comprobante para generarla"
                 MsgBox(men, MsgBoxStyle.Critical, "Ventas")
+                Me.txtFocus.Text = "nolimpia"
                 TextBox9.Focus()
+                Exit Sub
             End If
 
         End If
@@ -386,7 +388,7 @@ Partial Public Class VentasLX
         End If
         ' This runs after MakeDataSet has read every field it needs.
         limpiarDetalle()
-        If ultimaLinea = 0 Then
+        If ultimaLinea = -1 Then
             ultimaLinea = detVentas.Rows.Count - 1
         End If
         ' DataGridCell takes (row, column), so this selects the first column of the saved or last
