@@ -117,7 +117,11 @@ Partial Public Class VentasLX
         Me.AccesoVentas.ShowDialog()
         ' If the access dialog leaves Tag False the screen closes; otherwise the credit question
         ' is asked before the access text is copied into TextBox7.
-        If AccesoVentas.Tag = False Then Me.Close() Else VerificarTipoVenta()
+        If AccesoVentas.Tag = False Then
+            Me.Close()
+            Exit Sub
+        End If
+        VerificarTipoVenta()
 
         TextBox7.Text = AccesoVentas.TextBox1.Text
         TextBox7_Validated(Nothing, Nothing)
@@ -152,6 +156,7 @@ Partial Public Class VentasLX
             TextBox13.Text = 0
             recalculo = 2
         End If
+        f.Dispose()
 
     End Sub
 
