@@ -176,7 +176,7 @@ Partial Public Class VentasLX
             Exit Sub
         End If
 
-        If TextBox17.Text = 0 Or TextBox17.Text = "" Then
+        If TextBox17.Text = "" OrElse TextBox17.Text = 0 Then
             Mensaje("El comprobante no posee un Nro. de timbrado asignado, por favor verificar!!!")
             Exit Sub
         End If
@@ -320,6 +320,7 @@ Partial Public Class VentasLX
         End If
 
 
+        contadortransferencia = 0
         For ii = 0 To detVentas.Rows.Count - 1
             If detVentas.Rows(ii)("suc") = "002" Then
                 contadortransferencia = contadortransferencia + 1
@@ -343,7 +344,7 @@ Partial Public Class VentasLX
 
             Cobranza = detVentas.Rows(ii)("Cantidad")
 
-            If sentFuncion.Validar_Tabla("ACTUALIZARSTOCK", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo, "") = 1 Then
+            If sentFuncion.Validar_Tabla("ACTUALIZARSTOCK", "PRODUCTOS", "CODPRODUCTO", detVentas.Rows(ii)("Codproducto"), Principal.EmpCodigo, "") = 1 Then
                 For c = 0 To dtCantidad.Rows.Count - 1
 
                     Cantidad = dtCantidad.Rows(c)("CANTIDAD")
