@@ -91,11 +91,13 @@ Partial Public Class VentasLX
                     If Total <= 0 Then
                         MsgBox("Exiten productos que no tienem existencia en esta Sucursal...Verifique!!!")
                         Me.TextBox9.Focus()
+                        dr.Close()
 
                         Exit Sub
                     ElseIf detVentas.Rows(ii).Item("Cantidad") > Total Then
                         MsgBox("Exiten productos que no tienem existencia en esta Sucursal...Verifique!!!")
                         Me.TextBox9.Focus()
+                        dr.Close()
                         Exit Sub
                     End If
                 End If
