@@ -268,7 +268,7 @@ Partial Public Class VentasLX
             Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, EmpCodigo)
 
             TextBox17.Text = sentVentas.recuperarTimbrado(txtNumSucursal.Tag, TextBox3.Tag, IpMaquina, EmpCodigo)
-            If TextBox17.Text = 0 Or TextBox17.Text = "" Then
+            If TextBox17.Text = "" OrElse TextBox17.Text = 0 Then
                 Mensaje("Este comprobante no tiene asignado un nro de Timbrado, por favor verifique")
                 TextBox3.Text = ""
                 TextBox3.Tag = 0
@@ -313,10 +313,18 @@ Partial Public Class VentasLX
 
                     Loop
                 Catch
+                    Throw
                 Finally
                     dr.Close()
                 End Try
-            Catch
+            Catch ex As Exception
+                Mensaje("Ha ocurrido un error al recuperar el numero de comprobante: " & ex.Message)
+                TextBox4.Text = ""
+                TextBox3.Tag = 0
+                TextBox3.Text = ""
+                Label20.Text = ""
+                TextBox3.Focus()
+                Exit Sub
             End Try
 
             If TextBox4.Text <> "" Or cmdGrabar.Text <> "&Grabar" Then Me.TextBox4.Text = numSucursalPertenece & NroTimbrado & TextBox4.Text.PadLeft(7, "0"c)
