@@ -271,6 +271,11 @@ Partial Public Class VentasManual
             TxtMoneda29.Text = porcen + sumar2
             TxtMoneda29.TextoSQL(TxtMoneda29.Text)
 
+        Else
+
+            TxtMoneda29.Text = porcen
+            TxtMoneda29.TextoSQL(TxtMoneda29.Text)
+
         End If
 
     End Sub
@@ -362,6 +367,7 @@ Partial Public Class VentasManual
 
         Dim Reporte As New ReportDocument
 
+        Try
         Reporte.Load(nomRptFactura)
         rutaRpt = rutaRpt & "\DsBalance.xsd"
 
@@ -376,6 +382,10 @@ Partial Public Class VentasManual
         Reporte.PrintOptions.PrinterName = nomImpresora
         ' One copy, not collated. Page range 0, 0 prints all pages.
         Reporte.PrintToPrinter(1, False, 0, 0)
+        Finally
+            Reporte.Close()
+            Reporte.Dispose()
+        End Try
 
 
     End Sub
