@@ -413,6 +413,8 @@ Partial Public Class VentasManual
         imp.PrintOptions.PrinterName = nomImpresora
         ' One copy, not collated. A page range of 0 to 0 prints all pages.
         imp.PrintToPrinter(1, False, 0, 0)
+        imp.Close()
+        imp.Dispose()
 
     End Sub
     Private Sub MakeTableRemision()
