@@ -172,7 +172,7 @@ Partial Public Class VentasManual
             If Campo_clave_tablas <> 0 Then
                 TextBox23.Tag = Campo_clave_tablas
                 TextBox23.Text = Campo_numero_tablas
-                Label41.Text = Campo_descripcion_tablas
+                Label36.Text = Campo_descripcion_tablas
             End If
             e.Handled = True
         End If
@@ -433,6 +433,7 @@ Partial Public Class VentasManual
         preg.ShowDialog()
         If preg.DialogResult = Windows.Forms.DialogResult.Yes Then
             Dim tipcomanula As Long
+            Dim impresoraPedido As String = ""
             tipcomanula = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", "PED", EmpCodigo)
             If tipcomanula = 0 Then
                 Mensaje("Debe tener el tipo de comprobante PED - PEDIDO asignado a una impresora y para su máquina...")
@@ -440,23 +441,27 @@ Partial Public Class VentasManual
                 Try
                     dr = sentdetpc.Ultimo(tipcomanula, IpMaquina, EmpCodigo, SucCodigo)
                     Try
-                        ' The last row read sets the printer; if the query fails or returns no
-                        ' rows, nomImpresora keeps whatever value it already had.
+                        ' The last row read sets the printer; if the query returns no rows,
+                        ' impresoraPedido stays empty, so the order is not printed.
                         While dr.Read
-                            nomImpresora = dr.Item("impresora")
+                            impresoraPedido = dr.Item("impresora")
                         End While
                     Catch
+                        Throw
                     Finally
                         ' The reader is closed even when Read throws.
                         dr.Close()
                     End Try
-                Catch
+                Catch ex As Exception
+                    Mensaje("Error al buscar la impresora del pedido: " & ex.Message)
+                    preg.Dispose()
+                    Exit Sub
                 End Try
             End If
-            If nomImpresora = "" Then
+            If impresoraPedido = "" Then
                 Mensaje("No ha seleccionado una impresora")
             Else
-                Call ImpPedido(nomImpresora)
+                Call ImpPedido(impresoraPedido)
             End If
         End If
         preg.Dispose()
