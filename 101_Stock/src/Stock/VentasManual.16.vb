@@ -226,8 +226,8 @@ Namespace Stock
 
             ' Five passes from the closest match to the loosest: list, currency and priority; list
             ' and currency; list in TextBox15.Tag's currency; list in TextBox16.Tag's currency;
-            ' list alone. Setting Contador to 5 in a pass ends the search once that pass over the
-            ' rows is done.
+            ' list alone. A match in passes 1 to 4 sets Contador to 5 and leaves the rows, which
+            ' ends the search.
             For Contador = 1 To 5
                 For i = 0 To detPrecio.Rows.Count - 1
                     monedaPrecio = CLng(detPrecio.Rows(i)("codmoneda"))
@@ -244,14 +244,14 @@ Namespace Stock
                                 txtPrecio.Text = detPrecio.Rows(i)("precioventa")
                                 pre = CDec(txtPrecio.Text)
                                 Contador = 5
-                                Exit Select
+                                Exit For
                             End If
                         Case 2
                             If (detPrecio.Rows(i)("CODLISTA") = lista And detPrecio.Rows(i)("codmoneda") = TextBox6.Tag) Then
                                 txtPrecio.Text = detPrecio.Rows(i)("precioventa")
                                 pre = CDec(txtPrecio.Text)
                                 Contador = 5
-                                Exit Select
+                                Exit For
                             End If
                         Case 3
                             If (detPrecio.Rows(i)("CODLISTA") = lista And detPrecio.Rows(i)("codmoneda") = TextBox15.Tag) Then
@@ -271,7 +271,7 @@ Namespace Stock
 
                                 Contador = 5
 
-                                Exit Select
+                                Exit For
                             End If
                         Case 4
                             If (detPrecio.Rows(i)("CODLISTA") = lista And detPrecio.Rows(i)("codmoneda") = TextBox16.Tag) Then
@@ -287,7 +287,7 @@ Namespace Stock
 
                                 Contador = 5
 
-                                Exit Select
+                                Exit For
                             End If
                         Case 5
                             If detPrecio.Rows(i)("CODLISTA") = lista Then
@@ -366,6 +366,8 @@ Namespace Stock
                         dr.Close()
                         Return 0
                     End If
+                    dr.Close()
+                    Return cantidad
                 End If
             End If
             dr.Close()
