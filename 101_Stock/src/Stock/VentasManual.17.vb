@@ -229,12 +229,14 @@ Partial Public Class VentasManual
         If Numentrada.Trim <> "" Then
             If (sentFichas.Insertar(Val(Me.TextBox2.Tag), Me.Label19.Text.Trim, Me.txtNumSucursal.Tag, Me.lblDescripSuc.Text, Numentrada, UsuCodigo, EmpCodigo)) Then
                 MsgBox("Ficha actualizada", MsgBoxStyle.OkOnly, "Aviso")
+                Resultado = 1
             Else
                 MsgBox("Ficha no fue actualizada")
                 TextBox2.Focus()
             End If
         Else
         End If
+        Return Resultado
     End Function
     Private Sub TextBox30_Validated(sender As Object, e As EventArgs) Handles TextBox30.Validated
         If cmdGrabar.Enabled Then
@@ -261,7 +263,7 @@ Partial Public Class VentasManual
             TextBox32.Focus()
         End If
 
-        If KeyAscii = 42 And Me.TextBox28.ReadOnly = False Then
+        If KeyAscii = 42 And Me.TextBox30.ReadOnly = False Then
             Call Buscar_Tabla_Ultimo("MEDICO", "DESMEDICO", "CODMEDICO", "NUMMEDICO", "Buscar MEDICO", "MEDICOTECNICO = 1 and CODEMPRESA =", "", "", "", "", "", "", "", "", "", "")
             If Not Campo_clave_tablas = 0 Then
                 Me.TextBox30.Tag = Campo_clave_tablas
