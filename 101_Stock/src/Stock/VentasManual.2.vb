@@ -272,10 +272,12 @@ Partial Public Class VentasManual
                                 'agrega los apoyos sociales
                                 existeApoyoSocial = 1
                                 ' Adds one apoyos row for each applied support record.
-                                j = apoyos.Rows.Count + 1
-                                Dim Fila3 As DataRow = apoyos.NewRow
-                                apoyos.Rows.Add(Fila3)
-                                apoyos.Rows(j - 1)("CodApoyo") = codapoyo
+                                If apoyos.Select("CodApoyo = " & codapoyo).Length = 0 Then
+                                    j = apoyos.Rows.Count + 1
+                                    Dim Fila3 As DataRow = apoyos.NewRow
+                                    apoyos.Rows.Add(Fila3)
+                                    apoyos.Rows(j - 1)("CodApoyo") = codapoyo
+                                End If
                                 dr1.Close()
                             End If
                         End While
