@@ -196,6 +196,7 @@ Partial Public Class VentasManual
             frm = New Stock.AccesoAutorizado
             frm.ShowDialog()
             If frm.Tag = True Then
+                frm.Dispose()
                 ModuloCodigo = "Ventas"
                 If Entrar_OpciondeMenu(Stock.UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then ' si el permiso es denegado
                     MsgBox("Acceso Denegado... Usted no puede grabar este comprobante!!!", 16, "Control de Acceso")
@@ -204,6 +205,7 @@ Partial Public Class VentasManual
 
                 UsuarioVenta = UsuCodigo
             Else
+                frm.Dispose()
                 MsgBox("Acceso Denegado... Usted no puede grabar este comprobante!!!", MsgBoxStyle.Critical, "Control de Acceso")
                 Exit Sub ' no accede al boton de grabar
             End If
