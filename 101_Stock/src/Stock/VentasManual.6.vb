@@ -121,7 +121,7 @@ Partial Public Class VentasManual
         ' Or does not short-circuit, so both comparisons are always evaluated. When this holds,
         ' the beneficiary's code (CODCLIENTE2) drives the record lookup and is shown in large bold
         ' red. Otherwise the sale's own customer is used.
-        If Not TextBox33.Tag = Nothing Or TextBox33.Tag = 0 Then
+        If Not (TextBox33.Tag = Nothing Or TextBox33.Tag = 0) Then
             TextBox33.Font = New Font("Microsoft Sans Serif", 12, FontStyle.Bold)
             TextBox33.ForeColor = Color.IndianRed
             codcliente = TextBox33.Tag
@@ -137,10 +137,10 @@ Partial Public Class VentasManual
         nficha = sentFuncion.Descripcion_Tabla("NUMFICHA", "CLIENTESFICHAS", "CODCLIENTE", codcliente, EmpCodigo & " AND CODSUCURSAL = " & txtNumSucursal.Tag)
         If Not TextBox33.Tag = Nothing Or TextBox33.Tag = 0 Then
             ' An empty result or "0" means there is no branch record. The fallback reads CLIENTES
-            ' using TextBox2.Tag, the sale's customer, even when the beneficiary was chosen above.
+            ' using codcliente, the same customer chosen above.
             If nficha = "" Or nficha = "0" Then
                 'buscamos la ficha en clientes porque login sucursal, solo actualiza automaticamente la ficha de principal, no pregunte
-                nficha = sentFuncion.Descripcion_Tabla("NUMFICHA", "CLIENTES", "CODCLIENTE", TextBox2.Tag, EmpCodigo)
+                nficha = sentFuncion.Descripcion_Tabla("NUMFICHA", "CLIENTES", "CODCLIENTE", codcliente, EmpCodigo)
 
                 ' Label57 already holds CLINICAORIGEN from its binding. For example, origin "A"
                 ' with record "120" gives "Clínica Origen: A - Ficha Origen: 120".
@@ -186,8 +186,8 @@ Partial Public Class VentasManual
         cuentacuota = 0
         CargaFacturaCobrar()
 
-        ' This tests RadioButton1 as it stands before the instalment check below switches it.
-        If RadioButton1.Checked Then
+        ' This tests the same count that the instalment check below uses to select RadioButton1.
+        If cuentacuota = 0 Then
             Dim vrxcodcob As String
 
             ' The sale number goes through CLng(Val(...)), so non-numeric text in TextBox1 becomes
@@ -334,7 +334,7 @@ Partial Public Class VentasManual
         Dim nficha As String
         ' Or does not short-circuit, so both comparisons are always evaluated. When this holds,
         ' the beneficiary's code drives the record lookup and is shown in large bold red.
-        If Not TextBox33.Tag = Nothing Or TextBox33.Tag = 0 Then
+        If Not (TextBox33.Tag = Nothing Or TextBox33.Tag = 0) Then
             TextBox33.Font = New Font("Microsoft Sans Serif", 12, FontStyle.Bold)
             TextBox33.ForeColor = Color.IndianRed
             codcliente = TextBox33.Tag
@@ -348,11 +348,11 @@ Partial Public Class VentasManual
         ' AND CODSUCURSAL = 2".
         nficha = sentFuncion.Descripcion_Tabla("NUMFICHA", "CLIENTESFICHAS", "CODCLIENTE", codcliente, EmpCodigo & " AND CODSUCURSAL = " & txtNumSucursal.Tag)
         If Not TextBox33.Tag = Nothing Or TextBox33.Tag = 0 Then
-            ' An empty result or "0" falls back to CLIENTES using the sale's customer,
-            ' TextBox2.Tag, not the beneficiary.
+            ' An empty result or "0" falls back to CLIENTES using codcliente, the same customer
+            ' chosen above.
             If nficha = "" Or nficha = "0" Then
                 'buscamos la ficha en clientes porque login sucursal, solo actualiza automaticamente la ficha de principal, no pregunte
-                nficha = sentFuncion.Descripcion_Tabla("NUMFICHA", "CLIENTES", "CODCLIENTE", TextBox2.Tag, EmpCodigo)
+                nficha = sentFuncion.Descripcion_Tabla("NUMFICHA", "CLIENTES", "CODCLIENTE", codcliente, EmpCodigo)
 
                 Label57.Text = "Clínica Origen: " & Label57.Text.Trim & " - Ficha Origen: " & nficha
 
@@ -393,7 +393,7 @@ Partial Public Class VentasManual
         cuentacuota = 0
         CargaFacturaCobrar()
 
-        If RadioButton1.Checked Then
+        If cuentacuota = 0 Then
             Dim vrxcodcob As String
 
             ' TextBox1 is not bound in this method, so the payment lookup uses whatever sale
