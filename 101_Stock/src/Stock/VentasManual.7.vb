@@ -88,6 +88,7 @@ Partial Public Class VentasManual
             End While
 
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             dr.Close()
             MakeDataStyle()
@@ -235,8 +236,10 @@ Partial Public Class VentasManual
                         Next
                         apoyos.DefaultView.RowFilter = ""
                     End If
-                Catch Exc As Exception
+                Catch Exc As IndexOutOfRangeException
                     Mensaje("Seleccione una linea!")
+                Catch Exc As Exception
+                    MsgBox(Exc.ToString)
                 End Try
                 ' Lines are renumbered so Lin runs 1, 2, 3... again after rows were removed from
                 ' the middle.
