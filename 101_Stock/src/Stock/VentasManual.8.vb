@@ -59,7 +59,7 @@ Partial Public Class VentasManual
 
                         If TextBox33.Tag IsNot Nothing Then
 
-                            If sentFuncion.Descripcion_Tabla("CODCLIENTE_ASOCIADO", "CLIENTES", "CODCLIENTE", TextBox31.Tag, Principal.EmpCodigo) = TextBox2.Tag Then
+                            If sentFuncion.Descripcion_Tabla("CODCLIENTE_ASOCIADO", "CLIENTES", "CODCLIENTE", TextBox33.Tag, Principal.EmpCodigo) = TextBox2.Tag Then
                                 banBeneficiado = True
                             Else
                                 banBeneficiado = False
@@ -73,7 +73,7 @@ Partial Public Class VentasManual
 
 
 
-                        If V = "" Or V <> 0 Then
+                        If V <> "" AndAlso V <> 0 Then
                             If Not V Is Nothing Then
                                 a = sentFuncion.Descripcion_Tabla("LTRIM(RTRIM(APELLIDO)+' '+ RTRIM(NOMBRE))", "CLIENTES", "CODCLIENTE", V, Principal.EmpCodigo)
                                 Dim msg As New frmMensaje
