@@ -55,6 +55,8 @@ Partial Public Class VentasManual
             TextBox15.DataBindings.Add(New Binding("Tag", dsCotizacion, "Table.MONEDA1"))
             TextBox16.DataBindings.Add(New Binding("Tag", dsCotizacion, "Table.MONEDA2"))
         Catch
+            TxtMoneda1.Text = ""
+            TxtMoneda2.Text = ""
         Finally
             ' Finally runs even when the lookup threw and was swallowed, so any empty rate still
             ' produces this message.
