@@ -83,11 +83,12 @@ Partial Public Class VentasMarcasCliente
                 'colores del formulario 
                 '-----------------------------
                 If hijo.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    ' Colours are stored by name and rebuilt with Color.FromName.
-                    TopLeftColor.Color = Color.FromName(hijo.Attributes.GetNamedItem("value").Value.ToString())
+                    ' Colours are stored by name. AColor rebuilds known names and
+                    ' other names as hex ARGB.
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(hijo.Attributes.GetNamedItem("value").Value.ToString())
                 End If
                 If hijo.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    BottomRightColor.Color = Color.FromName(hijo.Attributes.GetNamedItem("value").Value.ToString())
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(hijo.Attributes.GetNamedItem("value").Value.ToString())
                 End If
                 '-----------------------------
             End If
@@ -609,7 +610,7 @@ Partial Public Class VentasMarcasCliente
                 excelWs.Cells(w, j) = dsEx.Tables("detalle").DefaultView(CInt(i))(Colexdataset(k))
                 j = j + 1
             Next
-            labelProgreso.Text = "Cargando " & w & " de " & ProgressBar1.Maximum & " registros"
+            labelProgreso.Text = "Cargando " & (w - 1) & " de " & ProgressBar1.Maximum & " registros"
             ' Row 1 holds the headers, so data row i goes to sheet row w = i + 2 and w - 1 equals
             ' the rows copied so far. With 3 rows, w runs 2, 3, 4, Value runs 1, 2, 3, and the
             ' last value equals Maximum.
