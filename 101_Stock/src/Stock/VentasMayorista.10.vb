@@ -5,6 +5,8 @@ Partial Public Class VentasMayorista
     Inherits System.Windows.Forms.Form
 
     Dim myDataSet As Object
+    Private precioSinPorcen As Decimal
+    Private precioConPorcen As Decimal
 
     Public Sub CargarDetallebase()
         limpiarDetalle()
@@ -97,11 +99,17 @@ Partial Public Class VentasMayorista
 
 
         precio = TxtMoneda4.Text
+        If precio = precioConPorcen Then
+            precio = precioSinPorcen
+        Else
+            precioSinPorcen = precio
+        End If
         porcenPrecio = TxtMoneda30.Text
-        ' Adds the markup to whatever TxtMoneda4 holds now, e.g. 200 at 15% gives 230. Validating
-        ' again applies it again: 230 becomes 264.5.
+        ' Adds the markup to the price before any markup, e.g. 200 at 15% gives 230. Validating
+        ' again starts from 200 again, so 230 stays.
         precio = (precio + ((precio * porcenPrecio) / 100))
         precio = Math.Round(precio, canDecimales)
+        precioConPorcen = precio
         TxtMoneda4.Text = precio
         TxtMoneda4.TextoSQL(TxtMoneda4.Text)
     End Sub
@@ -237,6 +245,9 @@ Partial Public Class VentasMayorista
         Dim codigo_lista2 As Decimal
         precio = 0
         j = 1
+        ' A new product starts its markup from its own price.
+        precioSinPorcen = 0
+        precioConPorcen = 0
         ' Passes 1 to 5 try ever looser matches for the given list: list, currency and priority;
         ' list and currency; list in the TextBox15.Tag currency; list in the TextBox16.Tag
         ' currency; then the list in any currency. Setting j to 5 in a match makes the j + 1 below
@@ -255,14 +266,14 @@ Partial Public Class VentasMayorista
                             txtPrecio.Text = detPrecio.Rows(a).Item("precioventa")
                             precio = txtPrecio.Text
                             j = 5
-                            Exit Select
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(a).Item("CODLISTA") = codlista And detPrecio.Rows(a).Item("codmoneda") = TextBox6.Tag Then
                             txtPrecio.Text = detPrecio.Rows(a).Item("precioventa")
                             precio = txtPrecio.Text
                             j = 5
-                            Exit Select
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(a).Item("CODLISTA") = codlista And detPrecio.Rows(a).Item("codmoneda") = TextBox15.Tag Then
@@ -274,7 +285,7 @@ Partial Public Class VentasMayorista
                             txtPrecio.Text = Math.Round(precio2 * cotizacion2 / cotizacion, canDecimales)
                             precio = txtPrecio.Text
                             j = 5
-                            Exit Select
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(a).Item("CODLISTA") = codlista And detPrecio.Rows(a).Item("codmoneda") = TextBox16.Tag Then
@@ -284,7 +295,7 @@ Partial Public Class VentasMayorista
                             txtPrecio.Text = Math.Round(precio2 * cotizacion2 / cotizacion, canDecimales)
                             precio = txtPrecio.Text
                             j = 5
-                            Exit Select
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(a).Item("CODLISTA") = codlista Then
@@ -407,10 +418,10 @@ Partial Public Class VentasMayorista
                     Dim desc As Decimal = CDec(TxtMoneda29.Text)
                     porcenPrecio = TxtMoneda30.Text
 
-                    If TxtMoneda6.Text.Length > 0 Then
+                    If TxtMoneda6.Text.Length > 0 AndAlso cant <> 0 Then
                         ' Turns the line total into a unit price, e.g. 1000 / 3 at 2 decimals is
-                        ' 333.33. An empty quantity is set to 0 above, and then this Decimal
-                        ' division throws.
+                        ' 333.33. An empty quantity is set to 0 above, and then the unit price
+                        ' is left as it is.
                         Dim preciosinIva As Decimal = Math.Round(precio / cant, canDecimales)
                         TxtMoneda4.Text = preciosinIva
                         TxtMoneda4.TextoSQL(TxtMoneda4.Text)
@@ -453,9 +464,9 @@ Partial Public Class VentasMayorista
                     Dim precio As Decimal = CDec(TxtMoneda5.Text)
                     Dim desc As Decimal = CDec(TxtMoneda29.Text)
                     porcenPrecio = TxtMoneda30.Text
-                    If TxtMoneda5.Text.Length > 0 Then
+                    If TxtMoneda5.Text.Length > 0 AndAlso cant <> 0 Then
                         ' Same unit price as the taxed column: the total divided by the quantity,
-                        ' rounded to canDecimales. A zero quantity throws here too.
+                        ' rounded to canDecimales. A zero quantity leaves it as it is here too.
                         Dim preciosinIva As Decimal = Math.Round(precio / cant, canDecimales)
                         TxtMoneda4.Text = preciosinIva
                         TxtMoneda4.TextoSQL(TxtMoneda4.Text)
