@@ -163,6 +163,7 @@ Partial Public Class VentasMayorista
 
         ' Generamos una instancia de CrystalReport 
         cFact = New CrystalDecisions.CrystalReports.Engine.ReportDocument
+        Try
 
         ' Cargamos el archivo rpt
         cFact.Load(ArchivoRpt)
@@ -175,6 +176,10 @@ Partial Public Class VentasMayorista
         cFact.PrintOptions.PrinterName = nomImpresora
         ' Prints one uncollated copy; 0, 0 prints every page.
         cFact.PrintToPrinter(1, False, 0, 0)
+        Finally
+            cFact.Close()
+            cFact.Dispose()
+        End Try
 
     End Sub
 
