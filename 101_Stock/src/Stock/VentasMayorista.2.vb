@@ -276,6 +276,7 @@ Partial Public Class VentasMayorista
                                         Call GeneraCuotas()
                                     Else
                                         Mensaje("Configurar en ventas el Vencimiento de facturas")
+                                        Exit Sub
                                     End If
 
                                 Else
