@@ -545,7 +545,7 @@ Partial Public Class VentasMayorista
     Private Sub TextBox4_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox4.KeyPress
         Dim ConvText As Short
         ConvText = Asc(e.KeyChar)
-        If ConvText <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        If ConvText <> 8 And TextBox5.Focused And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
             TextBox5.AppendText("/")
         End If
         If ConvText = 13 Then  'tecla enter
