@@ -77,6 +77,7 @@ Partial Public Class VentasMayorista
                         Mensaje("Este producto ya está INACTIVO...")
                         TextBox9.Text = ""
                         TextBox9.Focus()
+                        Exit Sub
                     End If
                     DecimalCotizacionProducto()
                     TxtMoneda18.TextoSQL(TxtMoneda18.Text)
@@ -170,6 +171,7 @@ Partial Public Class VentasMayorista
                                 If cantVenta < precioventalista Then
                                     Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                                     TxtMoneda4.TextoSQL(precioventalista)
+                                    cantVenta = precioventalista
                                     TxtMoneda4.Focus()
 
                                 End If
@@ -224,6 +226,7 @@ Partial Public Class VentasMayorista
                     If cantVenta < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.TextoSQL(precioventalista)
+                        cantVenta = precioventalista
                         TxtMoneda4.Focus()
 
                     End If
