@@ -269,11 +269,14 @@ Partial Public Class VentasMayorista
             If TextBox5.Text = "" Then
                 Mensaje("La fecha del comprobante no puede quedar en blanco")
                 TextBox5.Focus()
+                Exit Sub
             End If
             If IsDate(TextBox5.Text) Then
                 TextBox5.Text = CStr(CDate(TextBox5.Text))
             Else
                 Mensaje("La fecha introducida no es válida")
+                TextBox5.Focus()
+                Exit Sub
             End If
             If TextBox4.Text.Length > 0 Then
                 Dim Codigo As Long
@@ -377,10 +380,12 @@ Partial Public Class VentasMayorista
             If CDate(TextBox22.Text) < CDate(TextBox5.Text) Then
                 Mensaje("Esta fecha no puede ser menor que la fecha del comprobante")
                 TextBox22.Focus()
+                Exit Sub
             End If
             If CDec(NumericUpDown1.Value) < 0 Then
                 Mensaje("No ha definido la cantidad de cuotas")
                 NumericUpDown1.Focus()
+                Exit Sub
             End If
             Call GeneraCuotas()
 
