@@ -108,6 +108,8 @@ Partial Public Class VentasMayorista
         rptComprobantes.PrintOptions.PrinterName = nomImpresora
         ' One copy, not collated, with page range 0 to 0, which prints every page.
         rptComprobantes.PrintToPrinter(1, False, 0, 0)
+        rptComprobantes.Close()
+        rptComprobantes.Dispose()
     End Sub
     ''' <summary>
     ''' Runs only while saving is enabled and the button is in Grabar mode.
@@ -121,15 +123,19 @@ Partial Public Class VentasMayorista
                 porcen = TxtMoneda17.Text
                 If tipoprecio = 1 Then
                     ' With tipoprecio 1 the limit is only the machine's maximum discount.
-                    ' Otherwise PorcientoDescuento is added to it. Going over only shows a message
-                    ' and refocuses, and the loop below still applies porcen.
+                    ' Otherwise PorcientoDescuento is added to it. Going over shows a message,
+                    ' clears the discount and refocuses, so the loop below applies no discount.
                     If porcen > sentdetpc.MaximoDescuento(TextBox3.Tag, IpMaquina, EmpCodigo, SucCodigo) Then
                         Mensaje("UD. necesita autorización para realizar este Descuento")
+                        porcen = 0
+                        TxtMoneda17.Text = 0
                         TxtMoneda17.Focus()
                     End If
                 Else
                     If porcen > PorcientoDescuento + sentdetpc.MaximoDescuento(TextBox3.Tag, IpMaquina, EmpCodigo, SucCodigo) Then
                         Mensaje("UD. necesita autorización para realizar este Descuento")
+                        porcen = 0
+                        TxtMoneda17.Text = 0
                         TxtMoneda17.Focus()
                     End If
                 End If
@@ -142,12 +148,14 @@ Partial Public Class VentasMayorista
                         codproducto = detVentas.Rows(i).Item("codproducto")
                         codestado = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codproducto, EmpCodigo)
                         Dim estado As String = sentFuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", codestado, EmpCodigo)
-                        ' The first item whose state is OFE stops the loop when porcen is above 0.
-                        ' Rows before it have already been given the new discount values.
+                        ' The first item whose state is OFE, when porcen is above 0, clears porcen
+                        ' and restarts the loop so every row is given no discount.
                         If estado = "OFE" Then
                             If porcen > 0 Then
                                 bandera = False
-                                Exit For
+                                porcen = 0
+                                i = -1
+                                Continue For
                             End If
                         End If
                         Dim cantidad As Decimal = detVentas.Rows(i).Item("cantidad")
@@ -181,7 +189,7 @@ Partial Public Class VentasMayorista
                     'fin del for, y si hay descuentos en oferta
                     If bandera = False Then
                         Mensaje("No puede otorgar descuentos, hay productos en oferta")
-                        ' Clearing porcen does not recompute the rows already updated.
+                        ' The rows were already recomputed with no discount.
                         porcen = Nothing
                         TxtMoneda17.Text = ""
                         TxtMoneda17.Focus()
@@ -326,35 +334,42 @@ Partial Public Class VentasMayorista
                             ' Setting contador to 5 makes the increment after this pass exceed 5,
                             ' which ends the Do loop.
                             contador = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i).Item("CODLISTA") = CODLISTA And detPrecio.Rows(i).Item("codmoneda") = TextBox6.Tag Then
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             preciomenor = txtPrecio.Text
                             contador = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i).Item("CODLISTA") = CODLISTA And detPrecio.Rows(i).Item("codmoneda") = TextBox15.Tag Then
                             Cantidad = TxtMoneda1.Text
+                            If Cantidad = 0 Then Cantidad = 1
                             cotizacionvariable = TxtMoneda24.Text
                             ' Converts the row price with the TxtMoneda24 rate, divided by
-                            ' TxtMoneda1, which must not be zero. A price of 10 at rate 7000 over
+                            ' TxtMoneda1, where zero is taken as 1. A price of 10 at rate 7000 over
                             ' 1 gives 70000.
                             txtPrecio.Text = Math.Round((preciomayor * cotizacionvariable) / Cantidad, canDecimales)
                             preciomenor = txtPrecio.Text
                             contador = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i).Item("CODLISTA") = CODLISTA And detPrecio.Rows(i).Item("codmoneda") = TextBox16.Tag Then
                             Cantidad = TxtMoneda1.Text
+                            If Cantidad = 0 Then Cantidad = 1
                             cotizacionvariable = TxtMoneda24.Text
                             txtPrecio.Text = Math.Round((preciomayor * cotizacionvariable) / Cantidad, canDecimales)
                             preciomenor = txtPrecio.Text
                             contador = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(i).Item("CODLISTA") = CODLISTA Then
                             Cantidad = TxtMoneda1.Text
+                            If Cantidad = 0 Then Cantidad = 1
                             cotizacionvariable = TxtMoneda24.Text
                             txtPrecio.Text = Math.Round((preciomayor * cotizacionvariable) / Cantidad, canDecimales)
                             preciomenor = txtPrecio.Text
@@ -390,12 +405,13 @@ Partial Public Class VentasMayorista
     End Sub
     Private Sub saldocliente()
         totalsaldo = 0
+        minimafecha = ""
         dr = Me.SentSaldoCliente.SaldoCliente(TextBox2.Tag, EmpCodigo, TextBox5.Text)
         Dim vencimientofactura, vencimientopagare As String
         Dim cuentafactura, cuentapagare As Integer
         While dr.Read
             ' Due dates and counts come from the last row read. With no rows the counts stay 0 and
-            ' minimafecha is left unchanged.
+            ' minimafecha stays empty.
             totalsaldo = totalsaldo + dr.Item("saldocliente")
             vencimientofactura = dr.Item("vencimientofactura")
             vencimientopagare = dr.Item("vencimientopagare")
