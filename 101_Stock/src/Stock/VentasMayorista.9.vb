@@ -109,6 +109,7 @@ Partial Public Class VentasMayorista
 
             For m = 1 To detVentas.Rows.Count
                 madre = Funcion.Cadenas.Extrae(detVentas.Rows(m - 1).Item("Codigo"), 1, 6)
+                ban = 0
                 For i = 1 To detVentas2.Rows.Count
                     madretabla = detVentas2.Rows(i - 1).Item("Codigo")
                     If madretabla = madre Then
@@ -300,6 +301,8 @@ Partial Public Class VentasMayorista
         imp.PrintOptions.PrinterName = nomImpresora
         ' One copy, uncollated; start and end page 0 print every page.
         imp.PrintToPrinter(1, False, 0, 0)
+        imp.Close()
+        imp.Dispose()
     End Sub
 
     Private Sub MakeTableRemision()
