@@ -191,6 +191,7 @@ Partial Public Class VentasMayoristas
 
                     Principal.Mensaje("El precio ingresado no puede ser menor al precio de lista", WinPopup1)
                     TxtMoneda4.TextoSQL(precioventalista)
+                    precio = precioventalista
                     TxtMoneda4.Focus()
                 End If
             End If
@@ -248,7 +249,7 @@ Partial Public Class VentasMayoristas
         End If
         If TextBox25.Text < Fecha1.FechaDate Then
             Principal.Mensaje("La Fecha de Vencimiento debe ser mayor a la Fecha de la Factura", WinPopup1)
-            TextBox22.Focus()
+            TextBox25.Focus()
         Else
 
         End If
