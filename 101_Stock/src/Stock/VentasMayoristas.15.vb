@@ -191,10 +191,14 @@ Partial Public Class VentasMayoristas
                         If codigoDV = codigo And LinDV = LinEnv Then Continue For
                         cont = cont + 1
                         lin = CStr(LinEnv)
-                        lis.Add(fila)
                     Next
                     If cont = dtEnvase.Rows.Count Then
                         CodPro = CodPro + codigoDV.ToString.Trim & ", "
+                    End If
+                Next
+                For Each fila As DataRow In dtEnvase.Rows
+                    If detVentas.Select("CodProducto = " & fila.Item("CodProducto") & " AND Lin = " & fila.Item("Lin")).Length = 0 Then
+                        lis.Add(fila)
                     End If
                 Next
             Else
