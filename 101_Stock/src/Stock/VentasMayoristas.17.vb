@@ -47,11 +47,12 @@ Partial Public Class VentasMayoristas
             If num_doc = 1 Then
                 Try
                     ' Any exception from waiting on the send task is swallowed so printing still
-                    ' goes ahead. The CDC was already read above, before this wait.
+                    ' goes ahead. The CDC is read again after this wait.
                     enviarComprobante.Wait()
                 Catch ex As Exception
                     'si está abierto el archivo a enviar, se genera la excepción...
                 End Try
+                cdc = funcion.Descripcion_Tabla("CDC", "VENTAS", "CODVENTA", TextBox1.Text, EmpCodigo)
                 ' The string comparison cdc > "0" is ordinal text order, not numeric.
                 ' imprimirboleta forces the ticket branch even when there is no CDC.
                 If imprimirboleta OrElse ((formato = "FACTURA_TICKET" Or formato = "FORMATO_TICKET") And cdc > "0") Then
@@ -105,8 +106,8 @@ Partial Public Class VentasMayoristas
                                 ' passed to the print routine.
                                 Dim cantReg As Integer = funcion.ExecuteScalar("SELECT COUNT(*) FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & codSucursalPertenece & " AND [IP] = '" & Replace(IpMaquina, "'", "''") & "'")
                                 If cantReg > 0 Then
-                                    ipDvr = funcion.ExecuteScalar("SELECT IP_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & SucCodigo & " AND [IP] = '" & Replace(IpMaquina, "'", "''") & "'")
-                                    puertoDvr = funcion.ExecuteScalar("SELECT PUERTO_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & SucCodigo & " AND [IP] = '" & Replace(IpMaquina, "'", "''") & "'")
+                                    ipDvr = funcion.ExecuteScalar("SELECT IP_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & codSucursalPertenece & " AND [IP] = '" & Replace(IpMaquina, "'", "''") & "'")
+                                    puertoDvr = funcion.ExecuteScalar("SELECT PUERTO_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & codSucursalPertenece & " AND [IP] = '" & Replace(IpMaquina, "'", "''") & "'")
                                 End If
                                 ' cant_impresion is a string, so this compares numerically after
                                 ' conversion. With "2", only the second copy is flagged as the
@@ -155,8 +156,8 @@ Partial Public Class VentasMayoristas
                                 Dim puertoDvr As Integer
                                 Dim cantReg As Integer = funcion.ExecuteScalar("SELECT COUNT(*) FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & codSucursalPertenece & " AND [IP] = '" & Replace(IpMaquina, "'", "''") & "'")
                                 If cantReg > 0 Then
-                                    ipDvr = funcion.ExecuteScalar("SELECT IP_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & SucCodigo & "AND [IP] = '" & Replace(IpMaquina, "'", "''") & "'")
-                                    puertoDvr = funcion.ExecuteScalar("SELECT PUERTO_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & SucCodigo & "AND [IP] = '" & Replace(IpMaquina, "'", "''") & "'")
+                                    ipDvr = funcion.ExecuteScalar("SELECT IP_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & codSucursalPertenece & " AND [IP] = '" & Replace(IpMaquina, "'", "''") & "'")
+                                    puertoDvr = funcion.ExecuteScalar("SELECT PUERTO_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & codSucursalPertenece & " AND [IP] = '" & Replace(IpMaquina, "'", "''") & "'")
                                 End If
                                 Dim ultimoComprobante As Boolean = (i = cant_impresion)
 
