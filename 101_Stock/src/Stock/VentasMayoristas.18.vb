@@ -5,6 +5,8 @@ Namespace Stock
 Partial Public Class VentasMayoristas
     Inherits System.Windows.Forms.Form
 
+    Private cargaEnvaseFallida As Boolean
+
     Public Sub CargarTransferencia()
         ' The search leaves Campo_clave_tablas at 0 when nothing is chosen. That resets the form
         ' to a new, unlocked entry.
@@ -22,6 +24,16 @@ Partial Public Class VentasMayoristas
             lblTransferencia.Tag = Campo_clave_tablas
             BloquearDatosDePedido()
             CargarDetalleEnvaseTransferencia(Campo_clave_tablas)
+            If cargaEnvaseFallida Then
+                f10 = 0
+                lblTransferencia.Text = "F10 - FACTURAR TRANSFERENCIA"
+                lblTransferencia.Tag = Nothing
+                DesBloquearDatosDePedido()
+                limpiar()
+                Nuevo()
+                TextBox3.Focus()
+                Exit Sub
+            End If
             CargarDetallePedido(Campo_clave_tablas)
             codTransferencia = Campo_clave_tablas
             f10 = 0
@@ -47,6 +59,7 @@ Partial Public Class VentasMayoristas
         LimpiarEnvase()
 
         Dim _detalle As Integer
+        cargaEnvaseFallida = False
 
         Try
             ' Each row passes through the form controls so that TextoSQL formats the amounts.
@@ -85,6 +98,8 @@ Partial Public Class VentasMayoristas
             Next
         Catch ex As Exception
             MsgBox(ex.ToString)
+            dtEnvase.Rows.Clear()
+            cargaEnvaseFallida = True
         Finally
             MakeDataStyleEnvase()
         End Try
@@ -282,8 +297,8 @@ Partial Public Class VentasMayoristas
         End If
 
         porcentajedesc = descuento
-        ' Only the stored percentage is capped at 100. The amounts below are computed from the
-        ' uncapped discount value.
+        ' The percentage is capped at 100. The amounts below are computed from the capped
+        ' value.
         If porcentajedesc > 100 Then porcentajedesc = 100
 
         ' This is the discount per unit, used for the net price. The next line is the discount for
@@ -293,10 +308,10 @@ Partial Public Class VentasMayoristas
 
         ' Goes to the exempt branch when the previous taxed amount is zero and the discount is not
         ' exactly 100, or when there is no VAT divisor.
-        If (TxtMoneda6.Text = 0 And descuento <> 100) Or divisorIva = 0 Then ' Exenta
+        If (TxtMoneda6.Text = 0 And porcentajedesc <> 100) Or divisorIva = 0 Then ' Exenta
             ' Example with canDecimales 0: price 1000, discount 10%, quantity 3. The unit discount
             ' rounds to 100, so the line is 3 * 900 = 2700.
-            exenta = Math.Round(cantidad * (precioventabruto - Math.Round(((precioventabruto * descuento) / 100), canDecimales)), canDecimales)
+            exenta = Math.Round(cantidad * (precioventabruto - Math.Round(((precioventabruto * porcentajedesc) / 100), canDecimales)), canDecimales)
             gravada = 0
             iva = 0
             If precioventaneto = 0 Then
@@ -304,7 +319,7 @@ Partial Public Class VentasMayoristas
             End If
         Else
             exenta = 0
-            gravada = Math.Round(cantidad * (precioventabruto - Math.Round(((precioventabruto * descuento) / 100), canDecimales)), canDecimales)
+            gravada = Math.Round(cantidad * (precioventabruto - Math.Round(((precioventabruto * porcentajedesc) / 100), canDecimales)), canDecimales)
             If precioventaneto = 0 Then
                 precioventaneto = precioventabruto - descuentoNoGravado
             End If
