@@ -21,7 +21,7 @@ Partial Public Class VentasMayoristas
 
             Dim datosRucDevuelto As JalreNix.RucConsulta.DatosRuc
 
-            Dim frmCliente As New ClienteRapido
+            Using frmCliente As New ClienteRapido
 
             If URL = "" Or URL = "NULL" Then
                 If Val(ruc) >= 1000 Then
@@ -69,7 +69,7 @@ Partial Public Class VentasMayoristas
                             frmCliente.ShowDialog()
                             Label57.Text = "ESTADO RUC : " & datosRucDevuelto.EstadoRuc
                             TextBox2.Text = frmCliente.TextBox1.Text
-                            Mensaje("El cliente cuenta con un ESTADO : " & lbl_estado & " La facturacion continuaria", WinPopup1)
+                            Mensaje("El cliente cuenta con un ESTADO : " & datosRucDevuelto.EstadoRucTxT & " La facturacion continuaria", WinPopup1)
                             CIUsa_chk = True
                         Else
                             Mensaje("No se puede continuar la FACTURACION ya que el CLIENTE se encuentra en ESTADO " & datosRucDevuelto.EstadoRucTxT, WinPopup1)
@@ -90,7 +90,7 @@ Partial Public Class VentasMayoristas
 
                         Dim rucTemp As String = ruc
                         rucTemp = sentFuncion.Descripcion_Tabla("NUMRUC", "LISTARUC", "NUMRUC", rucTemp, EmpCodigo)
-                        If rucTemp <> "" Or rucTemp > "0" Then
+                        If rucTemp <> "" And rucTemp <> "0" Then
 
                             frmCliente.Tag = 5
                             frmCliente.TextBox1.Text = sentFuncion.Descripcion_Tabla("RTRIM(NUMRUC+'-'+CODIGO)", "LISTARUC", "NUMRUC", rucTemp, EmpCodigo)
@@ -156,7 +156,7 @@ Partial Public Class VentasMayoristas
                             frmCliente.ShowDialog()
                             Label57.Text = "ESTADO RUC : " & datosRucDevuelto.EstadoRuc
                             TextBox2.Text = frmCliente.TextBox1.Text
-                            Mensaje("El cliente cuenta con un ESTADO : " & lbl_estado & " La facturacion continuaria", WinPopup1)
+                            Mensaje("El cliente cuenta con un ESTADO : " & datosRucDevuelto.EstadoRucTxT & " La facturacion continuaria", WinPopup1)
                             CIUsa_chk = True
                         Else
                             Mensaje("No se puede continuar la FACTURACION ya que el CLIENTE se encuentra en ESTADO " & datosRucDevuelto.EstadoRucTxT, WinPopup1)
@@ -229,6 +229,7 @@ Partial Public Class VentasMayoristas
                 End If
 
             End If
+            End Using
             sentVentas.Insertarlogruc(TextBox2.Text, datosRucDevuelto.Conexion & " " & datosRucDevuelto.EstadoRuc, "mayorista")
         End If
 
@@ -475,6 +476,10 @@ Partial Public Class VentasMayoristas
         Dim num2 As String
         Dim num3 As String
         Dim descripcionNroComprobante As String = Me.sentFuncion.Descripcion_Tabla("NUMVENTA", "VENTAS", "CODVENTA", numventa, EmpCodigo)
+        If descripcionNroComprobante.Length < 13 Then
+            Mensaje("No se encontro el numero del comprobante", WinPopup1)
+            Exit Sub
+        End If
         num1 = descripcionNroComprobante.Substring(0, 3)
         num2 = descripcionNroComprobante.Substring(3, 3)
         num3 = descripcionNroComprobante.Substring(6, 7)
