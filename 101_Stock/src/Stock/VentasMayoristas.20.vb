@@ -206,6 +206,7 @@ Partial Public Class VentasMayoristas
                 dtTDJRegalo.Rows(dtTDJRegalo.Rows.Count - 1)("Monto") = montotarjeta
                 dtTDJRegalo.Rows(dtTDJRegalo.Rows.Count - 1)("CodDebito") = debcod
                 dtTDJRegalo.Rows(dtTDJRegalo.Rows.Count - 1)("CodProducto") = codprod
+                dtTDJRegalo.Rows(dtTDJRegalo.Rows.Count - 1)("CantDiaVen") = diasvencimiento
             Next
         End If
 
@@ -224,6 +225,7 @@ Partial Public Class VentasMayoristas
                 If k.Tag = False Then
                     e.Cancel = True
                 End If
+                k.Dispose()
             End If
         Else
             cerrarform.Close()
