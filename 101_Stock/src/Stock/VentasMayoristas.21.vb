@@ -307,7 +307,7 @@ Partial Public Class VentasMayorista
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then TextBox9.Focus()
+        If txtFocus.Text = "nolimpiar" OrElse txtFocus.Text = "nolimpia" Then TextBox9.Focus()
     End Sub
 
     ''' <summary>
