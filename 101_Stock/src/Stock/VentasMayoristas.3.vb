@@ -75,12 +75,12 @@ Partial Public Class VentasMayoristas
         For Each MiNode In MiNodoApp
             If MiNode.Name = "add" Then
                 If MiNode.Attributes.GetNamedItem("key").Value = "VentasColor1" Then
-                    ' Color.FromName turns the stored name back into a Color. It pairs with
+                    ' AColor turns the stored name back into a Color. It pairs with
                     ' Color.Name in ColorChanged.
-                    TopLeftColor.Color = Color.FromName(MiNode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(MiNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If MiNode.Attributes.GetNamedItem("key").Value = "VentasColor2" Then
-                    BottomRightColor.Color = Color.FromName(MiNode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(MiNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
