@@ -121,6 +121,8 @@ Partial Public Class VentasMayoristas
             Me.TxtMoneda2.TextoSQL(TxtMoneda2.Text)
 
 
+            Me.TextBox15.DataBindings.Clear()
+            Me.TextBox16.DataBindings.Clear()
             Me.TextBox15.DataBindings.Add(New Binding("Tag", dts, "Table.MONEDA1"))
             Me.TextBox16.DataBindings.Add(New Binding("Tag", dts, "Table.MONEDA2"))
 
