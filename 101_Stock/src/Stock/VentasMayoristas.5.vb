@@ -132,7 +132,7 @@ Partial Public Class VentasMayoristas
         End If
 
         If Label42.Text = "" Then
-            If Not (TextBox3.Text <> "AUI" Or TextBox3.Text <> "310") Then
+            If TextBox3.Text <> "AUI" And TextBox3.Text <> "310" Then
                 If detVentas.Rows.Count > 10 And dtPresupuestoVenta.Rows.Count = 0 Then
                     MsgBox("La cantidad de Productos en el detalle supera el limite de impresión de la Factura", MsgBoxStyle.Information, "Venta")
                     TextBox9.Focus()
@@ -140,7 +140,7 @@ Partial Public Class VentasMayoristas
                 End If
             End If
         Else
-            If Not (TextBox3.Text <> "AUI" Or TextBox3.Text <> "310") Then
+            If TextBox3.Text <> "AUI" And TextBox3.Text <> "310" Then
                 If detVentas.Rows.Count > 10 And dtPresupuestoVenta.Rows.Count = 0 Then
                     MsgBox("La cantidad de Productos en el detalle supera el limite de impresión de la Factura", MsgBoxStyle.Information, "Venta")
                     TextBox9.Focus()
