@@ -41,6 +41,7 @@ Partial Public Class VentasMayoristas
                 btAceptar.Focus()
             End If
         Catch ex As Exception
+            Mensaje(ex.Message, WinPopup1)
         Finally
         End Try
 
@@ -540,11 +541,14 @@ Partial Public Class VentasMayoristas
         End If
     End Sub
 
-    Private Sub TxtMoneda28_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtMoneda28.KeyPress
-        Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
-        If KeyAscii = Keys.Delete Then
+    Private Sub TxtMoneda28_KeyDownBorrar(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles TxtMoneda28.KeyDown
+        If e.KeyCode = Keys.Delete Then
             TxtMoneda28.Text = ""
         End If
+    End Sub
+
+    Private Sub TxtMoneda28_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtMoneda28.KeyPress
+        Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         If KeyAscii = Keys.Enter Then
             TxtMoneda30.Focus()
         End If
