@@ -80,7 +80,7 @@ Partial Public Class VentasMinoristas
                 If oVentas.EsMolinos() Then
                     ruc_valido = False
                     Dim VerificaCliente As String = sentFuncion.Descripcion_Tabla("CODCLIENTE", "CLIENTES", "NUMCLIENTE", TextBox2.Text.Trim, EmpCodigo)
-                    If VerificaCliente <> 0 Then
+                    If Val(VerificaCliente) <> 0 Then
                         cmdGrabar.Visible = False
                         If resultado <> Tipo_Identificacion.CedulaParaguaya Then
                             Label57.Text = "CONSULTANDO ESTADO"
