@@ -168,6 +168,7 @@ Partial Public Class VentasMinoristas
                         If precio < precioventalista Then
                             Mensaje("El precio ingresado no puede ser menor al precio de lista", WinPopup1)
                             TxtMoneda4.TextoSQL(precioventalista)
+                            precio = precioventalista
                             TxtMoneda4.Focus()
                         End If
 
@@ -265,7 +266,9 @@ Partial Public Class VentasMinoristas
 
 
             Catch ex As Exception
-
+                If TextBox9.Text <> "" Then
+                    Mensaje(ex.Message, WinPopup1)
+                End If
             End Try
         End If
        
