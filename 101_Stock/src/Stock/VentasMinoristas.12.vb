@@ -71,6 +71,7 @@ Partial Public Class VentasMinoristas
                     If PrecioTotal < precioventalista Then
                         Mensaje("El precio ingresado no puede ser menor al precio de lista", WinPopup1)
                         TxtMoneda4.TextoSQL(precioventalista)
+                        PrecioTotal = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
