@@ -169,6 +169,8 @@ Partial Public Class VentasMinoristas
                 ' TextBox6 is editable again only when no lines remain.
                 If detVentas.Rows.Count = 0 Then
                     TextBox6.Enabled = True
+                    TextBox6.ReadOnly = False
+                    TxtMoneda1.ReadOnly = False
                 Else
                     TextBox6.Enabled = False
                 End If
@@ -238,7 +240,8 @@ Partial Public Class VentasMinoristas
     End Sub
     Private Sub GeneraCuotas()
         Limpiardetallepago()
-        ' TextBox22 must hold a date; any other text throws here.
+        ' TextBox22 must hold a date; otherwise no instalments are generated.
+        If Not IsDate(TextBox22.Text) Then Exit Sub
         Dim fecha As Date = TextBox22.Text
         Dim Importe As Decimal
         Dim ImporteTot, ImporteAct As Decimal
