@@ -213,6 +213,7 @@ Partial Public Class VentasMinoristas
         ' In edit mode the row at Linea_9 is overwritten in place and keeps its Lin. Both markers
         ' are then reset so the next entry is treated as new.
         If EstadoDetalle9 = 2 Then
+            Linea_9 = dtEnvase.Rows.IndexOf(dtEnvase.DefaultView.Item(Linea_9).Row)
             dtEnvase.Rows(Linea_9)("CodProducto") = TextBox13.Tag
             dtEnvase.Rows(Linea_9)("CodEnvase") = TextBox19.Tag
             dtEnvase.Rows(Linea_9)("NumEnvase") = TextBox19.Text
@@ -363,6 +364,7 @@ Partial Public Class VentasMinoristas
         TextBox19.Tag = dtEnvase.DefaultView.Item(Linea_9)("CodEnvase")
         TextBox19.Text = funcion.Descripcion_Tabla("NUMENVASE", "ENVASE", "CODENVASE", dtEnvase.DefaultView.Item(Linea_9)("CodEnvase"), EmpCodigo)
         Label39.Text = dtEnvase.DefaultView.Item(Linea_9)("Envase")
+        TextBox21.Text = dtEnvase.DefaultView.Item(Linea_9)("LOTE")
         TxtMoneda28.TextoSQL(CDec(dtEnvase.DefaultView.Item(Linea_9)("Cantidad")))
         TxtMoneda26.TextoSQL(CDec(dtEnvase.DefaultView.Item(Linea_9)("Peso")))
         TxtMoneda30.TextoSQL(CDec(dtEnvase.DefaultView.Item(Linea_9)("SubTotal")))
