@@ -115,6 +115,9 @@ Partial Public Class VentasMinoristas
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Ventas")
+            TextBox19.Focus()
+            Exit Sub
         End Try
         Panel3.Visible = False
         HabilitarPaneles()
@@ -347,6 +350,7 @@ Partial Public Class VentasMinoristas
             End If
         End If
         If TextBox9.Text.Substring(0, 1).Equals("A") Then
+            agregarDetalle()
         Else
             Try
                 'Instancia las variables para almacenar los datos
@@ -417,7 +421,6 @@ Partial Public Class VentasMinoristas
             Catch ex As Exception
             End Try
         End If
-        agregarDetalle()
 
     End Sub
 
