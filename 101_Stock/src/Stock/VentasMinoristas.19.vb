@@ -124,8 +124,8 @@ Partial Public Class VentasMinoristas
                                 ' TxtMoneda39.
                                 Me.diferencia = diferencia
 
-                                ' The count filters on the branch this form belongs to, while the
-                                ' two reads below filter on Principal.SucCodigo.
+                                ' The count and the two reads below all filter on the branch
+                                ' this form belongs to.
                                 Dim limiteIP As Integer = Principal.funcion.ExecuteScalar("SELECT COUNT(*) FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & codSucursalPertenece & " AND [IP] = '" & Principal.IpMaquina & "'")
                                 Dim ip_dvr As String
                                 Dim puerto_dvr As Integer
@@ -134,8 +134,8 @@ Partial Public Class VentasMinoristas
                                 ' Nothing and puerto_dvr stays 0, and both are passed on
                                 ' unchanged.
                                 If limiteIP > 0 Then
-                                    ip_dvr = Principal.funcion.ExecuteScalar("SELECT IP_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & Principal.SucCodigo & " AND [IP] = '" & Principal.IpMaquina & "'")
-                                    puerto_dvr = Principal.funcion.ExecuteScalar("SELECT PUERTO_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & Principal.SucCodigo & " AND [IP] = '" & Principal.IpMaquina & "'")
+                                    ip_dvr = Principal.funcion.ExecuteScalar("SELECT IP_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & codSucursalPertenece & " AND [IP] = '" & Principal.IpMaquina & "'")
+                                    puerto_dvr = Principal.funcion.ExecuteScalar("SELECT PUERTO_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & codSucursalPertenece & " AND [IP] = '" & Principal.IpMaquina & "'")
                                 End If
 
                                 ' bajarCaja is True only on the last copy, so anything the report
@@ -204,8 +204,8 @@ Partial Public Class VentasMinoristas
                                 Dim puerto_dvr As Integer
 
                                 If limiteIP > 0 Then
-                                    ip_dvr = Principal.funcion.ExecuteScalar("SELECT IP_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & Principal.SucCodigo & "AND [IP] = '" & Principal.IpMaquina & "'")
-                                    puerto_dvr = Principal.funcion.ExecuteScalar("SELECT PUERTO_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & Principal.SucCodigo & "AND [IP] = '" & Principal.IpMaquina & "'")
+                                    ip_dvr = Principal.funcion.ExecuteScalar("SELECT IP_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & codSucursalPertenece & "AND [IP] = '" & Principal.IpMaquina & "'")
+                                    puerto_dvr = Principal.funcion.ExecuteScalar("SELECT PUERTO_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & codSucursalPertenece & "AND [IP] = '" & Principal.IpMaquina & "'")
                                 End If
 
                                 Dim bajarCaja As Boolean = a = cant_impresion
