@@ -41,7 +41,7 @@ Partial Public Class VentasMinoristas
         Try
             If CheckBox3.Checked Then
                 Dim dateDesde As Date = DateAdd(DateInterval.Day, -2, CDate(Fecha1.FechaCadena))
-                Buscar_Tabla("VENTASBALANZA VB", "(SELECT DESPRODUCTO FROM PRODUCTOS WHERE CODIGOORIGINAL = VB.CODIGOPRODUCTO)", "CODTICKET", "NUMTICKET", "Buscar Ventas de la Balanza", " VB.CODSUCURSALPERTENECE = " & codSucursalPertenece & " AND  VB.ESTADO = 0 AND CONVERT(VARCHAR(10),FECHA, 103) BETWEEN '" & dateDesde.ToShortDateString & "' AND '" & CType(Me.Fecha1, TextBox).Text & "'  AND CODEMPRESA =", "", "", "CONVERT(VARCHAR(10),FECHA, 103)", "Fecha", "CONVERT(VARCHAR(5),HORA , 108)", "Hora", "", "", "", "", "", "", 0L, "100")
+                Buscar_Tabla("VENTASBALANZA VB", "(SELECT DESPRODUCTO FROM PRODUCTOS WHERE CODIGOORIGINAL = VB.CODIGOPRODUCTO)", "CODTICKET", "NUMTICKET", "Buscar Ventas de la Balanza", " VB.CODSUCURSALPERTENECE = " & codSucursalPertenece & " AND  VB.ESTADO = 0 AND CONVERT(DATETIME, CONVERT(VARCHAR(10),FECHA, 103), 103) BETWEEN CONVERT(DATETIME, '" & dateDesde.ToShortDateString & "', 103) AND CONVERT(DATETIME, '" & CType(Me.Fecha1, TextBox).Text & "', 103)  AND CODEMPRESA =", "", "", "CONVERT(VARCHAR(10),FECHA, 103)", "Fecha", "CONVERT(VARCHAR(5),HORA , 108)", "Hora", "", "", "", "", "", "", 0L, "100")
             Else
                 Buscar_Tabla("VENTASBALANZA VB", "(SELECT DESPRODUCTO FROM PRODUCTOS WHERE CODIGOORIGINAL = VB.CODIGOPRODUCTO)", "CODTICKET", "NUMTICKET", "Buscar Ventas de la Balanza", " VB.CODSUCURSALPERTENECE = " & codSucursalPertenece & " AND  VB.ESTADO = 0 AND CONVERT(VARCHAR(10),FECHA, 103) = '" & CType(Me.Fecha1, TextBox).Text & "'  AND CODEMPRESA =", "", "", "CONVERT(VARCHAR(10),FECHA, 103)", "Fecha", "CONVERT(VARCHAR(5),HORA , 108)", "Hora", "", "", "", "", "", "", 0L, "100")
             End If
@@ -77,11 +77,12 @@ Partial Public Class VentasMinoristas
             Try
 
                 Dim MiArchivo As String = archivos(i)
+                Dim srReaded As StreamReader = Nothing
                 Try
 
 
                     Dim resultImportacion As Long = 0
-                    Dim srReaded As New StreamReader(MiArchivo)
+                    srReaded = New StreamReader(MiArchivo)
                     Dim lineaLeida As String = ""
                     Dim cont As Integer = 0
                     Dim lineas As New ArrayList
@@ -118,6 +119,8 @@ Partial Public Class VentasMinoristas
                                     canti = Mid(linea1, 6, 4) & "." & Mid(linea1, 10, 2)
                                 ElseIf unidad = 1 Then
                                     canti = Mid(linea1, 6, 6)
+                                Else
+                                    canti = ""
                                 End If
                                 precio = Mid(linea1, 12, 5)
                                 importe = Mid(linea1, 17, 6)
@@ -156,6 +159,8 @@ Partial Public Class VentasMinoristas
 
                 Catch ex As Exception
                     MsgBox(ex.Message, MsgBoxStyle.Critical, "Ha ocurrido un error al intentar leer los archivos!")
+                Finally
+                    If srReaded IsNot Nothing Then srReaded.Close()
                 End Try
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Critical, "Ha ocurrido un error al intentar leer los archivos!")
@@ -250,7 +255,7 @@ Partial Public Class VentasMinoristas
         End If
         If dtEnvase.DefaultView.Count > 0 Then
             For f = 0 To dtEnvase.DefaultView.Count - 1
-                Peso = Peso + CDec(dtEnvase.Rows(f).Item("Peso"))
+                Peso = Peso + CDec(dtEnvase.DefaultView(f).Item("Peso"))
             Next
         End If
         If CType(TxtMoneda33, TextBox).Text = 0 Or Me.TextBox9.Text.Length = 12 Or banlong12 = 1 Then
