@@ -144,7 +144,7 @@ Partial Public Class VentasMinoristas
                     ' When the service fails for NATVer 1, the local LISTARUC table is consulted
                     ' instead.
                     RucSDV = sentFuncion.Descripcion_Tabla("NUMRUC", "LISTARUC", "NUMRUC", RucSDV, Principal.EmpCodigo)
-                    If (RucSDV <> "" Or RucSDV > "0") Then
+                    If (RucSDV <> "" And RucSDV <> "0") Then
                         AgregarCliente.Tag = 5
                         AgregarCliente.TextBox1.Text = sentFuncion.Descripcion_Tabla("RTRIM(NUMRUC+'-'+CODIGO)", "LISTARUC", "NUMRUC", RucSDV, Principal.EmpCodigo)
                         Dim DENOM As String
@@ -361,6 +361,7 @@ Partial Public Class VentasMinoristas
             If (Principal.URL = "" Or Principal.URL = "NULL") Then
                 ' With no service configured, only numbers of 1000 and above are looked up in
                 ' LISTARUC. Smaller numbers get no dialog.
+                Me.Label55.Text = ""
                 If (Val(NroRuc1) >= 1000) Then
                     Dim razonsocial As String
                     If (numrucdv > 0) Then
@@ -386,7 +387,6 @@ Partial Public Class VentasMinoristas
 
 
                 End If
-                Me.Label55.Text = ""
                 Exit Sub
             Else
                 ' With a dash, only the part before it is sent to the service. The dialog still
@@ -414,7 +414,7 @@ Partial Public Class VentasMinoristas
                                 clientesrapida.ShowDialog()
                                 Me.Label55.Text = "ESTADO RUC : " & DatosRuc.EstadoRuc
                                 TextBox2.Text = clientesrapida.TextBox1.Text
-                                Principal.Mensaje("El cliente cuenta con un ESTADO : " & lbl_estado & " La facturacion continuaria", WinPopup1)
+                                Principal.Mensaje("El cliente cuenta con un ESTADO : " & DatosRuc.EstadoRucTxT & " La facturacion continuaria", WinPopup1)
                                 Me.CIUsa_chk = True
                             Else
                                 Principal.Mensaje("No se puede continuar la FACTURACION ya que el CLIENTE se encuentra en ESTADO " & DatosRuc.EstadoRucTxT, WinPopup1)
@@ -508,7 +508,7 @@ Partial Public Class VentasMinoristas
                                 clientesrapida.ShowDialog()
                                 Me.Label55.Text = "ESTADO RUC : " & DatosRuc.EstadoRuc
                                 TextBox2.Text = clientesrapida.TextBox1.Text
-                                Principal.Mensaje("El cliente cuenta con un ESTADO : " & lbl_estado & " La facturacion continuaria", WinPopup1)
+                                Principal.Mensaje("El cliente cuenta con un ESTADO : " & DatosRuc.EstadoRucTxT & " La facturacion continuaria", WinPopup1)
                                 Me.CIUsa_chk = True
                             Else
                                 Principal.Mensaje("No se puede continuar la FACTURACION ya que el CLIENTE se encuentra en ESTADO " & DatosRuc.EstadoRucTxT, WinPopup1)
