@@ -125,6 +125,10 @@ Partial Public Class VentasMinoristas
         ' NUMVENTA is split into fixed widths of 3, 3 and 7 characters and must be at least 13
         ' long. For example, "0010020000123" gives "001", "002" and "0000123". A shorter value
         ' makes Substring throw.
+        If String.IsNullOrEmpty(NumVentaResultado) OrElse NumVentaResultado = "0" Then
+            Mensaje("Seleccione una venta", WinPopup1)
+            Exit Sub
+        End If
         nro1 = NumVentaResultado.Substring(0, 3)
         nro2 = NumVentaResultado.Substring(3, 3)
         nro3 = NumVentaResultado.Substring(6, 7)
@@ -146,6 +150,7 @@ Partial Public Class VentasMinoristas
                 ' as an AggregateException.
                 resultadoLote = FacturacionElectronicaServices.ProcesarLotePorFactura(numventa, FORMAT_KUDE, CShort(EmpCodigo), 2).Result
                 If resultadoLote = True Then
+                    TextBox1.Text = numventa
                     Imprimir(False)
                 End If
             ElseIf Resp.EstadoProceso = "RECHAZADO" Then
@@ -155,6 +160,7 @@ Partial Public Class VentasMinoristas
                 Dim FORMAT_KUDE As String = funcion.Descripcion_Tabla("FORMATO_KUDE", "DETPC", "CODSUCURSAL = " & codSucursalPertenece & " AND CODCOMPROBANTE = " & TextBox3.Tag & " AND IP", IpMaquina, EmpCodigo)
                 resultadoLote = FacturacionElectronicaServices.ProcesarLotePorFactura(numventa, FORMAT_KUDE, CShort(EmpCodigo), 2).Result
                 If resultadoLote = True Then
+                    TextBox1.Text = numventa
                     Imprimir(False)
                 End If
 
@@ -448,6 +454,7 @@ Partial Public Class VentasMinoristas
                 dtTDJRegalo.Rows(dtTDJRegalo.Rows.Count - 1)("CodTarjeta") = codtarjeta
                 dtTDJRegalo.Rows(dtTDJRegalo.Rows.Count - 1)("NumTarjeta") = numtarjeta
                 dtTDJRegalo.Rows(dtTDJRegalo.Rows.Count - 1)("Monto") = monto
+                dtTDJRegalo.Rows(dtTDJRegalo.Rows.Count - 1)("CantDiaVen") = diasven
                 dtTDJRegalo.Rows(dtTDJRegalo.Rows.Count - 1)("CodDebito") = iddebito
                 dtTDJRegalo.Rows(dtTDJRegalo.Rows.Count - 1)("CodProducto") = codproducto
 
@@ -471,8 +478,9 @@ Partial Public Class VentasMinoristas
                 End If
             End If
         Else
-            sentFacturasMinoristas.Close()
+            sentFacturasMinoristas.Dispose()
         End If
+        sentSupervisor.Dispose()
     End Sub
 
 End Class
