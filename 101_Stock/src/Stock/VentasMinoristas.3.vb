@@ -83,10 +83,10 @@ Partial Public Class VentasMinoristas
         For Each objNode In doc.Item("configuration").Item("Usuario")
             If objNode.Name = "add" Then
                 If objNode.Attributes.GetNamedItem("key").Value = "VentasColor1" Then
-                    TopLeftColor.Color = Color.FromName(objNode.Attributes.GetNamedItem("value").Value.ToString())
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(objNode.Attributes.GetNamedItem("value").Value.ToString())
                 End If
                 If objNode.Attributes.GetNamedItem("key").Value = "VentasColor2" Then
-                    BottomRightColor.Color = Color.FromName(objNode.Attributes.GetNamedItem("value").Value.ToString())
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(objNode.Attributes.GetNamedItem("value").Value.ToString())
                 End If
 
             End If
