@@ -262,10 +262,10 @@ Partial Public Class VentasMinoristas
                 DgCuotas.CurrentCell = d
             Else
                 If TextBox1.Text = "" Then
-                    NumericUpDown1.Value = cantidadcuotas
                     ' With no instalments yet, the defaults are the set number of instalments,
                     ' first due the invoice date plus frecuencia days.
                     TextBox22.Text = Fecha1.FechaDate.AddDays(frecuencia)
+                    NumericUpDown1.Value = cantidadcuotas
                 Else
                     NumericUpDown1.Value = 0
                     TextBox22.ResetText()
@@ -604,7 +604,7 @@ Partial Public Class VentasMinoristas
         ' '+' opens the container list when TxtMoneda33 is above zero, otherwise according to the
         ' weighable rules below.
         If tecla = 43 Then
-            If TxtMoneda33.Text > 0 Then
+            If TxtMoneda33.Text <> "" AndAlso TxtMoneda33.Text > 0 Then
                 Call MostrarEnvase()
             Else
                 Dim valor As Integer
