@@ -354,6 +354,7 @@ Partial Public Class VentasMinoristas2
                         Dim msg As String = "El precio ingresado no puede ser menor al precio de lista"
                         Mensaje(msg, WinPopup1)
                         TxtMoneda4.TextoSQL(precioventalista)
+                        MUnit = CDec(precioventalista)
                         TxtMoneda4.Focus()
                     End If
                 End If
@@ -428,7 +429,7 @@ Partial Public Class VentasMinoristas2
         If CDate(TextBox25.Text) < Fecha1.FechaDate Then
             Dim msg As String = "La Fecha de Vencimiento debe ser mayor a la Fecha de la Factura"
             Mensaje(msg, WinPopup1)
-            TextBox22.Focus()
+            TextBox25.Focus()
             Exit Sub
         End If
 
