@@ -531,9 +531,9 @@ Partial Public Class VentasMinoristas2
                             End If
 
 
-                            ' The schedule is rebuilt from the count and first due date just set,
-                            ' so amounts are recomputed from the total.
-                            GeneraCuotas()
+                            ' When a first due date is set, the schedule is rebuilt from it and
+                            ' the count, so amounts are recomputed from the total.
+                            If IsDate(TextBox22.Text) Then GeneraCuotas()
 
                             cmdGrabar.Focus()
 
