@@ -83,15 +83,16 @@ Partial Public Class VentasMinoristas2
         ' EstadoDetalle9 = 2 means an existing container row at Linea_9 is being edited; its Lin
         ' is kept and the edit state is reset afterwards.
         If EstadoDetalle9 = 2 Then
-            dtEnvase.Rows(Linea_9)("CodProducto") = TextBox13.Tag
-            dtEnvase.Rows(Linea_9)("CodEnvase") = TextBox19.Tag
-            dtEnvase.Rows(Linea_9)("NumEnvase") = CStr(TextBox19.Text)
-            dtEnvase.Rows(Linea_9)("Envase") = CStr(Label39.Text)
-            dtEnvase.Rows(Linea_9)("Cantidad") = CStr(TxtMoneda28.Text)
-            dtEnvase.Rows(Linea_9)("Peso") = CStr(TxtMoneda26.Text)
-            dtEnvase.Rows(Linea_9)("SubTotal") = CStr(TxtMoneda30.Text)
-            dtEnvase.Rows(Linea_9)("ControlarPeso") = funcion.Validar_Tabla("CONTROLARPESO", "ENVASE", "CODENVASE", TextBox19.Tag, EmpCodigo)
-            dtEnvase.Rows(Linea_9)("ControlarStock") = funcion.Validar_Tabla("CONTROLARSTOCK", "ENVASE", "CODENVASE", TextBox19.Tag, EmpCodigo)
+            Dim filaEnvase As DataRow = dtEnvase.DefaultView(Linea_9).Row
+            filaEnvase("CodProducto") = TextBox13.Tag
+            filaEnvase("CodEnvase") = TextBox19.Tag
+            filaEnvase("NumEnvase") = CStr(TextBox19.Text)
+            filaEnvase("Envase") = CStr(Label39.Text)
+            filaEnvase("Cantidad") = CStr(TxtMoneda28.Text)
+            filaEnvase("Peso") = CStr(TxtMoneda26.Text)
+            filaEnvase("SubTotal") = CStr(TxtMoneda30.Text)
+            filaEnvase("ControlarPeso") = funcion.Validar_Tabla("CONTROLARPESO", "ENVASE", "CODENVASE", TextBox19.Tag, EmpCodigo)
+            filaEnvase("ControlarStock") = funcion.Validar_Tabla("CONTROLARSTOCK", "ENVASE", "CODENVASE", TextBox19.Tag, EmpCodigo)
             Linea_9 = 0
             EstadoDetalle9 = 0
         Else
@@ -420,7 +421,9 @@ Partial Public Class VentasMinoristas2
                     End If
                 End If
             Catch ex As Exception
-
+                Mensaje("Verifique el peso ingresado", WinPopup1)
+                TxtMoneda33.Focus()
+                Exit Sub
             End Try
 
             Panel3.Visible = False
