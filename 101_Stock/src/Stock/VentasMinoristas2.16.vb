@@ -105,9 +105,11 @@ Partial Public Class VentasMinoristas2
             If Not IsNumeric(TxtMoneda4.Text) Then
                 Mensaje("Producto no tiene precio", WinPopup1)
                 TextBox9.Focus()
+                Exit Sub
             ElseIf CDec(TxtMoneda4.Text) <= 0 Then
                 Mensaje("Producto no tiene precio", WinPopup1)
                 TextBox9.Focus()
+                Exit Sub
             Else
                 agregarDetalle()
                 TextBox9.Focus()
@@ -115,8 +117,10 @@ Partial Public Class VentasMinoristas2
         Else
             If Not IsNumeric(TxtMoneda4.Text) Then
                 TxtMoneda4.Focus()
+                Exit Sub
             ElseIf CDec(TxtMoneda4.Text) <= 0 Then
                 TxtMoneda4.Focus()
+                Exit Sub
             Else
                 agregarDetalle()
                 TextBox9.Focus()
@@ -193,6 +197,8 @@ Partial Public Class VentasMinoristas2
             reporte.PrintOptions.ApplyPageMargins(define_margenes)
         End If
         reporte.PrintToPrinter(1, False, 0, 0)
+        reporte.Close()
+        reporte.Dispose()
 
     End Sub
 
@@ -321,6 +327,7 @@ Partial Public Class VentasMinoristas2
         Dim Cantidad As New DataColumn("Cantidad", Type.GetType("System.String"))
         Dim Precio As New DataColumn("Precio", Type.GetType("System.String"))
         Dim Importe As New DataColumn("Importe", Type.GetType("System.String"))
+        Dim SucPertenece As New DataColumn("SucPertenece", Type.GetType("System.String"))
 
 
         dtTicket.Columns.Add(Lin)
@@ -332,6 +339,7 @@ Partial Public Class VentasMinoristas2
         dtTicket.Columns.Add(Hora)
         dtTicket.Columns.Add(Precio)
         dtTicket.Columns.Add(Importe)
+        dtTicket.Columns.Add(SucPertenece)
 
 
     End Sub
@@ -404,6 +412,7 @@ Partial Public Class VentasMinoristas2
                     Importe = ""
                     Lin = 0
                     codVendedor = 0
+                    Try
                     Do
                         C = File.ReadLine
                         If Not C Is Nothing Then
@@ -447,7 +456,9 @@ Partial Public Class VentasMinoristas2
                             End If
                         End If
                     Loop Until C Is Nothing
+                    Finally
                     File.Close()
+                    End Try
                     'dtTicket tiene todas las lineas del archivo lista, pasar a la tabla general
 
                     If dtTicket.Rows.Count > 0 Then
