@@ -8,7 +8,7 @@ Partial Public Class VentasMinoristas2
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Color.Name is stored because Configuraciones reads the colours back with Color.FromName.
+    ''' Color.Name is stored because Configuraciones reads it back with AColor.
     ''' Refresh repaints the gradient at once.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
@@ -67,10 +67,10 @@ Partial Public Class VentasMinoristas2
             ' Child nodes include comments and whitespace, so only add elements are read.
             If sNode.Name = "add" Then
                 If sNode.Attributes.GetNamedItem("key").Value = "VentasColor1" Then
-                    TopLeftColor.Color = Color.FromName(sNode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(sNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If sNode.Attributes.GetNamedItem("key").Value = "VentasColor2" Then
-                    BottomRightColor.Color = Color.FromName(sNode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(sNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
