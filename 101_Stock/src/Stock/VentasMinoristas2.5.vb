@@ -50,6 +50,8 @@ Partial Public Class VentasMinoristas2
             TxtMoneda1.TextoSQL(TxtMoneda1.Text)
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
 
+            TextBox15.DataBindings.Clear()
+            TextBox16.DataBindings.Clear()
             TextBox15.DataBindings.Add(New Binding("Tag", dsCotizacion, "Table.MONEDA1"))
             TextBox16.DataBindings.Add(New Binding("Tag", dsCotizacion, "Table.MONEDA2"))
         Catch
