@@ -416,26 +416,25 @@ Partial Public Class VentasMinoristas2
         pbEliminarPresupuestoVenta.Visible = False
     End Sub
     Private Sub MostrarDataGrid()
-        ' Any exception here is swallowed, and the remaining steps are skipped, including the
-        ' btCancelar setting and the focus move.
+        ' Any exception here is shown and the remaining grid steps are skipped, but the
+        ' btCancelar setting and the focus move still run.
         Try
             DgCuotas.DataSource = Nothing
             If detCobranza.Rows.Count > 0 Then
                 ' Setting Value raises ValueChanged when the value changes, and that handler can
-                ' call GeneraCuotas. It reads TextBox22, which still holds its previous text here
-                ' because the date is set on the next line.
-                NumericUpDown1.Value = detCobranza.Rows.Count
+                ' call GeneraCuotas. It reads TextBox22, so the stored date is written first.
                 TextBox22.Text = (detCobranza.Rows(0)!VENCIMIENTO)
+                NumericUpDown1.Value = detCobranza.Rows.Count
                 MakeTotalesCobranza()
                 DgCuotas.DataSource = detCobranza
                 DgCuotas.CurrentCell = New DataGridCell(detCobranza.Rows.Count - 1, 0)
 
             Else
                 If TextBox1.Text = "" Then
-                    ' Same order as above: the ValueChanged check sees the old TextBox22 text.
-                    NumericUpDown1.Value = cantidadcuotas
+                    ' Same order as above: the ValueChanged check sees the new TextBox22 text.
                     ' The default first due date is the invoice date plus frecuencia days.
                     TextBox22.Text = Fecha1.FechaDate.AddDays(frecuencia)
+                    NumericUpDown1.Value = cantidadcuotas
 
                 Else
                     NumericUpDown1.Value = 0
@@ -445,6 +444,10 @@ Partial Public Class VentasMinoristas2
                 DgCuotas.DataSource = Nothing
 
             End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+
+        Finally
             ' With text in TextBox1 cancelling is disabled, so the panel can only be left through
             ' btAceptar.
             If TextBox1.Text = "" Then
@@ -454,12 +457,6 @@ Partial Public Class VentasMinoristas2
                 btCancelar.Enabled = False
                 btAceptar.Focus()
             End If
-
-        Catch ex As Exception
-
-
-        Finally
-
         End Try
 
     End Sub
