@@ -10,6 +10,7 @@ Partial Public Class VentasMinoristas2015
         If cmdGrabar.Enabled = False Then Exit Sub
         ' A percentage over PORCIENTODESCUENTO is capped to it and focus returns without touching
         ' the lines.
+        If Not IsNumeric(TxtMoneda17.Text) Then Exit Sub
         If CDec(TxtMoneda17.Text) > PORCIENTODESCUENTO Then
             MsgBox("El Porcentaje de Descuento no puede ser mayor a " + PORCIENTODESCUENTO.ToString + vbCrLf + "Consulte con el Administrador", MsgBoxStyle.Information, "Venta")
             TxtMoneda17.TextoSQL(PORCIENTODESCUENTO)
