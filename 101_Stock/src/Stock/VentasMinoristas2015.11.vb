@@ -432,8 +432,14 @@ Partial Public Class VentasMinoristas2015
                 MakeTotales()
                 ' The sale currency can be chosen again only when no lines remain.
                 If detVentas.Rows.Count = 0 Then TextBox6.Enabled = True Else TextBox6.Enabled = False
+                If detVentas.Rows.Count = 0 Then
+                    TextBox6.ReadOnly = False
+                    TxtMoneda1.ReadOnly = False
+                End If
             Else
                 dgDetalle.UnSelect(dgDetalle.CurrentRowIndex)
+                Linea = 0
+                EstadoDetalle = 0
                 TextBox9.Focus()
             End If
             agregarNuevoDetalle()
