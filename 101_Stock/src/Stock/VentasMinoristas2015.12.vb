@@ -244,6 +244,8 @@ Partial Public Class VentasMinoristas2015
                     Else
                         NumericUpDown1.Value = 0
                         TextBox22.ResetText()
+                        cmdGrabar.Focus()
+                        Exit Sub
                     End If
 
 
