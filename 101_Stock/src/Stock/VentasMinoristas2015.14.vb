@@ -295,6 +295,7 @@ Partial Public Class VentasMinoristas2015
         Dim Can As New DataColumn("Cantidad", Type.GetType("System.String"))
         Dim Prec As New DataColumn("Precio", Type.GetType("System.String"))
         Dim Impo As New DataColumn("Importe", Type.GetType("System.String"))
+        Dim Suc As New DataColumn("SucPertenece", Type.GetType("System.String"))
 
         dtTicket.Columns.Add(cod)
         dtTicket.Columns.Add(ticke)
@@ -305,6 +306,7 @@ Partial Public Class VentasMinoristas2015
         dtTicket.Columns.Add(hor)
         dtTicket.Columns.Add(Prec)
         dtTicket.Columns.Add(Impo)
+        dtTicket.Columns.Add(Suc)
 
     End Sub
 
@@ -315,7 +317,7 @@ Partial Public Class VentasMinoristas2015
         Try
             If (CheckBox3.Checked) Then
                 Buscar_Tabla("VENTASBALANZA VB", "(SELECT DESPRODUCTO FROM PRODUCTOS WHERE CODIGOORIGINAL = VB.CODIGOPRODUCTO)", "CODTICKET", "NUMTICKET", "Buscar Ventas de la Balanza", " VB.CODSUCURSALPERTENECE = " + codSucursalPertenece.ToString + " AND " _
-                + " VB.ESTADO = 0 AND CONVERT(VARCHAR(10),FECHA, 103) BETWEEN '" + DateAdd(DateInterval.Day, -2, CDate(Fecha1.FechaCadena)).ToShortDateString + "' AND '" + Fecha1.Text + "' " _
+                + " VB.ESTADO = 0 AND FECHA >= '" + DateAdd(DateInterval.Day, -2, CDate(Fecha1.FechaCadena)).ToString("yyyyMMdd", CultureInfo.InvariantCulture) + "' AND FECHA < '" + DateAdd(DateInterval.Day, 1, CDate(Fecha1.FechaCadena)).ToString("yyyyMMdd", CultureInfo.InvariantCulture) + "' " _
                 + " AND CODEMPRESA =", "", "", "CONVERT(VARCHAR(10),FECHA, 103)", "Fecha", "CONVERT(VARCHAR(5),HORA , 108)", "Hora", "", "", "", "", "", "", 0, "100")
             Else
                 Buscar_Tabla("VENTASBALANZA VB", "(SELECT DESPRODUCTO FROM PRODUCTOS WHERE CODIGOORIGINAL = VB.CODIGOPRODUCTO)", "CODTICKET", "NUMTICKET", "Buscar Ventas de la Balanza", " VB.CODSUCURSALPERTENECE = " + codSucursalPertenece.ToString + " AND " _
@@ -366,6 +368,7 @@ Partial Public Class VentasMinoristas2015
                     Dim registro As String = ""
                     Dim nroLinea As Integer = 0
                     Dim columnas As New ArrayList
+                    Try
                     Do
                         registro = objReader.ReadLine()
                         If Not registro Is Nothing Then
@@ -417,7 +420,9 @@ Partial Public Class VentasMinoristas2015
 
                         End If
                     Loop Until registro Is Nothing
-                    objReader.Close()
+                    Finally
+                        objReader.Close()
+                    End Try
                     If dtTicket.Rows.Count > 0 Then
                         linAffected = sentVentas.InsertarDeBalanza(dtTicket, UsuCodigo, EmpCodigo)
                     End If
