@@ -79,7 +79,8 @@ Partial Public Class VentasMinoristas2015
             DecimalMoneda()
             DecimalCotizacion()
             MonedaCotizacion()
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             If TextBox6.Text = "" Then
                 Mensaje("No existe una moneda predeterminada, por favor ingrese una", WinPopup1)
