@@ -102,7 +102,7 @@ Partial Public Class VentasMinoristas2015
 
             CargarLineaPresupuestoVenta()
         Catch ex As Exception
-            MsgBox(e.ToString)
+            MsgBox(ex.ToString)
 
         Finally
         End Try
