@@ -101,7 +101,7 @@ Partial Public Class VentasMinoristas2015
                             If CDec(TxtMoneda20.Text) = 0 Then
                                 TxtMoneda20.Text = 1
                             End If
-                            If TxtMoneda3.Text = "" Then
+                            If TxtMoneda3.Text = "" OrElse sender IsNot Nothing Then
                                 TxtMoneda4.TextoSQL(Math.Round(PrecioSinIva * CDec(TxtMoneda20.Text), canDecimales))
                             End If
                         End If
@@ -387,7 +387,7 @@ Partial Public Class VentasMinoristas2015
 
         If TextBox25.Text < Me.Fecha1.FechaDate Then
             Mensaje("La Fecha de Vencimiento debe ser mayor a la Fecha de la Factura", WinPopup1)
-            TextBox22.Focus()
+            TextBox25.Focus()
         Else
         End If
     End Sub
