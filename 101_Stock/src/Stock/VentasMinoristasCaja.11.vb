@@ -176,6 +176,7 @@ Partial Public Class VentasMinoristasCaja
                     If cantidadPrecio < precioventalista Then
                         Mensaje("El precio ingresado no puede ser menor al precio de lista", WinPopup1)
                         TxtMoneda4.TextoSQL(precioventalista)
+                        cantidadPrecio = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
@@ -231,7 +232,7 @@ Partial Public Class VentasMinoristasCaja
 
         If CDate(TextBox25.Text) < Fecha1.FechaDate Then
             Mensaje("La Fecha de Vencimiento debe ser mayor a la Fecha de la Factura", WinPopup1)
-            TextBox22.Focus()
+            TextBox25.Focus()
         End If
     End Sub
 
