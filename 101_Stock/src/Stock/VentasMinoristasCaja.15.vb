@@ -120,10 +120,10 @@ Partial Public Class VentasMinoristasCaja
                         End If
                     Next
                     TxtMoneda35.TextoSQL(PesoMinimo)
-                    ' With a minimum weight and no weighed containers, the whole quantity counts
-                    ' as one unit. Example: 12.4 over containers totalling 4 gives an average of
-                    ' 3.1, checked against PesoMinimo..PesoMaximo.
-                    If PesoMinimo > 0 Then
+                    ' With a minimum or maximum weight and no weighed containers, the whole
+                    ' quantity counts as one unit. Example: 12.4 over containers totalling 4 gives
+                    ' an average of 3.1, checked against PesoMinimo..PesoMaximo.
+                    If PesoMinimo > 0 Or PesoMaximo > 0 Then
                         If PesoTot = 0 Then
                             PesoTot = 1
                         End If
