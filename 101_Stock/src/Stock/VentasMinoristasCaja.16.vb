@@ -346,7 +346,7 @@ Partial Public Class VentasMinoristasCaja
             dtEnvase.Rows(Linea_9)("ControlarPeso") = Principal.funcion.Validar_Tabla("CONTROLARPESO", "ENVASE", "CODENVASE", TextBox19.Tag, Principal.EmpCodigo)
             dtEnvase.Rows(Linea_9)("ControlarStock") = Principal.funcion.Validar_Tabla("CONTROLARSTOCK", "ENVASE", "CODENVASE", TextBox19.Tag, Principal.EmpCodigo)
             dtEnvase.Rows(Linea_9)("LOTE") = TextBox21.Text
-            Linea_9 = 0
+            Linea_9 = -1
             EstadoDetalle9 = 0
         Else
             '
