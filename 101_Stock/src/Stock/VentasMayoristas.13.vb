@@ -401,6 +401,8 @@ Partial Public Class VentasMayoristas
                 ' TextBox6 becomes editable again only once no lines remain.
                 If detVentas.Rows.Count = 0 Then
                     TextBox6.Enabled = True
+                    TextBox6.ReadOnly = False
+                    TxtMoneda1.ReadOnly = False
                 Else
                     TextBox6.Enabled = False
                 End If
