@@ -299,6 +299,8 @@ Partial Public Class VentasMayoristas
             ' The client field is editable only while the sale has no lines.
             If detVentas.Rows.Count = 0 Then
                 TextBox6.Enabled = True
+                TextBox6.ReadOnly = False
+                TxtMoneda1.ReadOnly = False
             Else
                 TextBox6.Enabled = False
             End If
