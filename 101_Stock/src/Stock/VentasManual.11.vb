@@ -11,7 +11,7 @@ Partial Public Class VentasManual
     Private Function agregarNuevaCuota()
         If TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
-            TxtMoneda16.Focus()
+            TxtMoneda13.Focus()
         Else
             If TextBox25.Text.Length = 0 Then
                 Mensaje("Ingrese Fecha de Vencimiento")
@@ -392,6 +392,7 @@ Partial Public Class VentasManual
                 TextBox5.Text = CDate(TextBox5.Text)
             Else
                 Mensaje("La fecha introducida no es válida")
+                Exit Sub
 
             End If
             'CONTROLAR TIMBRADO
