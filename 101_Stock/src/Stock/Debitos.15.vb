@@ -356,6 +356,8 @@ Partial Public Class Debitos
                         dr.Close()
                         Return 0
                     End If
+                    dr.Close()
+                    Return cantidad
                 End If
             End If
             dr.Close()
