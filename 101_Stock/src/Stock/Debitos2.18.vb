@@ -301,8 +301,8 @@ Partial Public Class Debitos2
     End Sub
 
     ''' <summary>
-    ''' Returns 0 when the product has no stock row for the branch. Otherwise it returns the stock
-    ''' on hand, not the requested quantity, and the caller compares the two.
+    ''' Returns 0 when the product has no stock row for the branch, and the request once a sale
+    ''' above stock is confirmed. Otherwise it returns the stock on hand; the caller compares.
     ''' </summary>
     Private Function ValidarCantidad(ByVal codProducto As Long, ByVal codSucursal As Long, ByVal cantidad As Decimal) As Decimal
         dr = sentVentas.Producto_Sucursal(codProducto, codSucursal)
@@ -336,6 +336,8 @@ Partial Public Class Debitos2
                         dr.Close()
                         Return 0
                     End If
+                    dr.Close()
+                    Return cantidad
 
                 End If
             End If
