@@ -101,7 +101,7 @@ Partial Public Class DebitosMod
             detVentas.Rows.Clear()
             For row = 0 To dt.Rows.Count - 1
                 ' ValidarCantidad returns 0 to drop the line. Otherwise it returns the stock on
-                ' hand, which may exceed the ordered quantity.
+                ' hand, which may exceed the ordered quantity, or the order once it is confirmed.
                 cantidadDisponible = ValidarCantidad(dt.Rows(row)("CODPRODUCTO"), Val(txtNumSucursal.Tag()), dt.Rows(row)("CANTIDADPEDIDO"))
                 If cantidadDisponible = 0 Then
                     MsgBox("El Producto " & dt.Rows(row)("CODIGOBARRA") & " " & dt.Rows(row)("DESPRODUCTO") & vbCrLf & _
@@ -309,8 +309,8 @@ Partial Public Class DebitosMod
     ''' <summary>
     ''' Returns 0 when the product has no stock row in the branch. With StockNegativo = 0, stock at
     ''' or below 0 gives 0, and a request above the stock gives the stock. Otherwise a larger
-    ''' request asks for confirmation, and "NO" or no answer gives 0. Every other path returns
-    ''' stockActual, not cantidad.
+    ''' request asks for confirmation: "NO" or no answer gives 0, a yes gives cantidad. Every other
+    ''' path returns stockActual.
     ''' </summary>
     Private Function ValidarCantidad(ByVal codProducto As Long, ByVal codSucursal As Long, ByVal cantidad As Decimal) As Decimal
 
@@ -340,6 +340,8 @@ Partial Public Class DebitosMod
                         dr.Close()
                         Return 0
                     End If
+                    dr.Close()
+                    Return cantidad
                 End If
             End If
 
