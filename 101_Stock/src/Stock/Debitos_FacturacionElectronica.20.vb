@@ -127,8 +127,9 @@ Partial Public Class Debitos_FacturacionElectronica
     End Sub
 
     ''' <summary>
-    ''' Returns the stock on hand, not the quantity accepted. 0 means the sale is refused: no stock
-    ''' row, no stock while negative stock is off, or the user declined. When cantidad exceeds the
+    ''' Returns the stock on hand, or the request once a sale above it is confirmed. 0 means the
+    ''' sale is refused: no stock row, no stock while negative stock is off, or the user declined.
+    ''' When cantidad exceeds the
     ''' stock and negative stock is off, the stock is returned so the caller can show what is
     ''' available.
     ''' </summary>
@@ -166,12 +167,13 @@ Partial Public Class Debitos_FacturacionElectronica
                         dr.Close()
                         Return 0
                     End If
+                    dr.Close()
+                    Return cantidad
                 End If
             End If
             dr.Close()
 
-            ' With negative stock allowed and the sale confirmed, this can be lower than cantidad
-            ' or below zero.
+            ' The stock covers the request here, so the caller keeps the requested quantity.
             Return StockReal
         End If
     End Function
