@@ -161,6 +161,7 @@ Partial Public Class VentasNetas
                     Mensaje("Este producto ya está INACTIVO...")
                     TextBox9.Text = ""
                     TextBox9.Focus()
+                    Exit Sub
                 End If
 
                 DecimalCotizacionProducto()
