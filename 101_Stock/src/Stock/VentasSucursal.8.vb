@@ -204,6 +204,7 @@ Partial Public Class VentasSucursal
                         Mensaje("Este producto ya está INACTIVO...")
                         TextBox9.Text = ""
                         TextBox9.Focus()
+                        Exit Sub
                     End If
 
                     DecimalCotizacionProducto()
