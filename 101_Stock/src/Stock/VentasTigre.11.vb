@@ -344,6 +344,7 @@ Partial Public Class VentasTigre
                         Mensaje("Este producto ya está INACTIVO...")
                         TextBox9.Text = ""
                         TextBox9.Focus()
+                        Exit Sub
                     End If
                     DecimalCotizacionProducto()
 
