@@ -382,10 +382,13 @@ Partial Public Class Debitos
 
         ' Once the quantity reaches the product's CANTIDAD, the product's porcencantidad is added
         ' to porcen. For example, porcen 5, porcencantidad 3 and CANTIDAD 10 with 12 entered give
-        ' 8. Entering 9 leaves TxtMoneda29 unchanged.
+        ' 8. Entering 9 gives porcen, 5.
         If impOriginal >= cantidadBase Then
             Dim porc As Decimal = sentFuncion.TraeImporte("porcencantidad", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo)
             TxtMoneda29.Text = porcen + porc
+            TxtMoneda29.TextoSQL(TxtMoneda29.Text)
+        Else
+            TxtMoneda29.Text = porcen
             TxtMoneda29.TextoSQL(TxtMoneda29.Text)
         End If
 
