@@ -344,6 +344,9 @@ Partial Public Class Debitos2
             ' porcencantidad 10, TxtMoneda29 shows 15.
             TxtMoneda29.Text = porcen + preciofinal
             TxtMoneda29.TextoSQL(TxtMoneda29.Text)
+        Else
+            TxtMoneda29.Text = porcen
+            TxtMoneda29.TextoSQL(TxtMoneda29.Text)
         End If
     End Sub
     Private Sub ImprimirComprobante()
