@@ -229,7 +229,7 @@ Partial Public Class DebitosMod
         ' Quantity discount: once the entered quantity reaches the product's CANTIDAD, the
         ' discount becomes porcen plus porcencantidad. Example: porcen 5, porcencantidad 3,
         ' CANTIDAD 10, entering 12 gives 8. A CANTIDAD of 0 makes every quantity qualify. Below
-        ' the threshold TxtMoneda29 is left as it was.
+        ' the threshold it is porcen.
         CantidadMinima = sentFuncion.TraeImporte("CANTIDAD", "PRODUCTOS", "CODIGOBARRA", Me.TextBox9.Text, EmpCodigo)
         If CantidadIngresada >= CantidadMinima Then
             Dim porcentajePorCantidad As Decimal
@@ -240,6 +240,9 @@ Partial Public Class DebitosMod
             TxtMoneda29.TextoSQL(TxtMoneda29.Text)
 
 
+        Else
+            TxtMoneda29.Text = porcen
+            TxtMoneda29.TextoSQL(TxtMoneda29.Text)
         End If
     End Sub
 
