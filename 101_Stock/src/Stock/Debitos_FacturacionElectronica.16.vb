@@ -393,6 +393,9 @@ Partial Public Class Debitos_FacturacionElectronica
             cantmenor = porcen + porcencantidad
             TxtMoneda29.Text = cantmenor
             TxtMoneda29.TextoSQL(TxtMoneda29.Text)
+        Else
+            TxtMoneda29.Text = porcen
+            TxtMoneda29.TextoSQL(TxtMoneda29.Text)
         End If
     End Sub
 
