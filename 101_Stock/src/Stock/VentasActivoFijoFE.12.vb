@@ -91,6 +91,9 @@ Partial Public Class VentasActivoFijoFE
             Dim pormas As Decimal = sentFuncion.TraeImporte("porcencantidad", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
             TxtMoneda29.Text = porcen + pormas
             TxtMoneda29.TextoSQL(TxtMoneda29.Text)
+        Else
+            TxtMoneda29.Text = porcen
+            TxtMoneda29.TextoSQL(TxtMoneda29.Text)
         End If
 
     End Sub
