@@ -93,6 +93,9 @@ Partial Public Class VentasFarmacia
             cantidaddiferencia = sentFuncion.TraeImporte("porcencantidad", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo)
             TxtMoneda29.Text = porcen + cantidaddiferencia
             TxtMoneda29.TextoSQL(TxtMoneda29.Text)
+        Else
+            TxtMoneda29.Text = porcen
+            TxtMoneda29.TextoSQL(TxtMoneda29.Text)
         End If
     End Sub
     Private Sub ImprimirComprobante()
