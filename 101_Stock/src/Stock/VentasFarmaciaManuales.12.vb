@@ -199,6 +199,9 @@ Partial Public Class VentasFarmaciaManuales
             Dim PorcenCantidad As Decimal = sentFuncion.TraeImporte("porcencantidad", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo)
             TxtMoneda29.Text = porcen + PorcenCantidad
             TxtMoneda29.TextoSQL(TxtMoneda29.Text)
+        Else
+            TxtMoneda29.Text = porcen
+            TxtMoneda29.TextoSQL(TxtMoneda29.Text)
         End If
     End Sub
 
