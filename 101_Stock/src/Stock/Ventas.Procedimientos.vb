@@ -203,7 +203,7 @@ Partial Public Class Ventas
         ' conversion in MakeDataSetCobranza.
         If TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
-            TxtMoneda16.Focus()
+            TxtMoneda13.Focus()
             Exit Function
         End If
 
