@@ -81,7 +81,7 @@ Partial Public Class VentasActivoFijoFE
         ' A row is added only when both an amount and a due date are present.
         If TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
-            TxtMoneda16.Focus()
+            TxtMoneda13.Focus()
         Else
             If TextBox25.Text.Length = 0 Then
                 Mensaje("Ingrese Fecha de Vencimiento")
