@@ -82,7 +82,7 @@ Partial Public Class VentasPDVnuevo
     Private Function agregarNuevaCuota()
         If TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
-            TxtMoneda16.Focus()
+            TxtMoneda13.Focus()
         Else
             If TextBox25.Text.Length = 0 Then
                 Mensaje("Ingrese Fecha de Vencimiento")
