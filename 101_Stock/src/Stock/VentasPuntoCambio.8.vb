@@ -397,7 +397,7 @@ Partial Public Class VentasPuntoCambio
         ' Only the amount and the due date are required; the instalment number is not checked.
         If TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
-            TxtMoneda16.Focus()
+            TxtMoneda13.Focus()
         ElseIf TextBox25.Text.Length = 0 Then
             Mensaje("Ingrese Fecha de Vencimiento")
             TextBox25.Focus()
