@@ -527,7 +527,7 @@ Partial Public Class VentasPuntoCopia
 
         If Me.TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
-            Me.TxtMoneda16.Focus()
+            Me.TxtMoneda13.Focus()
             Exit Function
         End If
         If Me.TextBox25.Text.Length = 0 Then
