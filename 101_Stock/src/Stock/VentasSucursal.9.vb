@@ -107,7 +107,7 @@ Namespace Stock
 
             If TxtMoneda13.Text.Length = 0 Then
                 Mensaje("Debe cargar importe de Cuota")
-                TxtMoneda16.Focus()
+                TxtMoneda13.Focus()
                 Exit Function
             End If
 
