@@ -126,7 +126,7 @@ Partial Public Class VentasFarmacia
                     ' 33.33 each and the sum is 99.99, so 0.01 is added.
                     TxtMoneda13.Text = importefijo + (CType(TxtMoneda12.Text, Decimal) - importetotal)
                     TxtMoneda13.TextoSQL(TxtMoneda13.Text)
-                    detCobranza.Rows(0)("Importe") = TxtMoneda13.Text
+                    detCobranza.Rows(Cantidad_cuotas - 1)("Importe") = TxtMoneda13.Text
                 End If
 
                 ' The total is summed again from the stored rows, so TxtMoneda14 shows what the
@@ -214,6 +214,7 @@ Partial Public Class VentasFarmacia
     End Sub
     Private Sub btAceptar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btAceptar.Click
         Dim cantItems As Integer
+        CargarFormaPago = 3
         cantItems = detCobranza.Rows.Count
         If detCobranza.Rows.Count = 0 Then
             Mensaje("El comprobante número " & TextBox4.Text & " no contiene cuotas a Pagar ")
