@@ -6,10 +6,10 @@ Partial Public Class VentasFarmaciaManuales
 
     ''Verificar Stock del Producto 
     Private Function ValidarCantidad(ByVal codProducto As Long, ByVal codSucursal As Long, ByVal cantidad As Decimal) As Decimal
-        ' Returns the stock to use, not the requested quantity. Zero means do not sell: there is
-        ' no stock row for this product and branch, stock is zero or less while StockNegativo is
-        ' 0, or the user declined. Stock 5 with a request of 8 returns 5, and stock 10 with a
-        ' request of 3 returns 10.
+        ' Returns the stock to use, or the request once a sale above stock is confirmed. Zero
+        ' means do not sell: there is no stock row for this product and branch, stock is zero or
+        ' less while StockNegativo is 0, or the user declined. Stock 5 with a request of 8
+        ' returns 5, and stock 10 with a request of 3 returns 10.
         dr = sentVentas.Producto_Sucursal(codProducto, codSucursal)
         If Not dr.HasRows Then
             dr.Close()
@@ -18,8 +18,7 @@ Partial Public Class VentasFarmaciaManuales
         dr.Read()
         Dim StockActual As Decimal = dr.Item("cantidad")
         ' StockNegativo 0 caps the sale at the branch stock. Any other value lets the user confirm
-        ' a sale above stock, and then the stock itself is returned, which may be zero or
-        ' negative.
+        ' a sale above stock, and then the requested quantity is returned.
         If StockNegativo = 0 Then
 
             If StockActual <= 0 Then
@@ -38,6 +37,8 @@ Partial Public Class VentasFarmaciaManuales
                     dr.Close()
                     Return 0
                 End If
+                dr.Close()
+                Return cantidad
             End If
         End If
         dr.Close()
