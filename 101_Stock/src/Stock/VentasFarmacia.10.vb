@@ -61,6 +61,7 @@ Partial Public Class VentasFarmacia
                     TxtMoneda3.TextoSQL(TxtMoneda3.Text)
                 End If
                 Dim i As Integer
+                Dim esBonificacion As Boolean = False
                 ' A barcode already in the grid asks about a bonus line. An answer of "NO" or
                 ' empty discards the entry, and any other answer sets the line discount to 100.
                 For i = 1 To detVentas.Rows.Count
@@ -77,6 +78,7 @@ Partial Public Class VentasFarmacia
                             Exit Sub
                         Else
                             TxtMoneda29.Text = 100
+                            esBonificacion = True
                             Exit For
                         End If
                     End If
@@ -280,6 +282,7 @@ Partial Public Class VentasFarmacia
                         Me.TxtMoneda29.Text = porcen
                     End If
                 End If
+                If esBonificacion Then TxtMoneda29.Text = 100
                 Me.TxtMoneda30.Text = comision
                 TxtMoneda29.TextoSQL(TxtMoneda29.Text)
                 TxtMoneda30.TextoSQL(TxtMoneda30.Text)
