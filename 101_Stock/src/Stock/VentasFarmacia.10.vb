@@ -164,6 +164,7 @@ Partial Public Class VentasFarmacia
                 ' precioventalista becomes the floor that is enforced whenever ModificaPrecio is
                 ' 2.
                 Me.precioventalista = TxtMoneda4.Text
+                If Me.EstadoDetalle <> 0 Then TxtMoneda4.TextoSQL(precio)
 
                 ' An empty cost is set to 0 so the Decimal assignment below does not fail.
                 If Me.TxtMoneda18.Text = "" Then Me.TxtMoneda18.Text = 0
