@@ -23,10 +23,10 @@ Partial Public Class VentasFarmaciaManuales
                 Mensaje("Esta venta no se puede eliminar porque ya fue generado en el Libro de Ventas")
 
             'Validcion Planilla Cobranza
-            ElseIf sentFuncion.Validar_Tabla("CODVENTA", "DOCUMENTOSENTREGADOS", "CODVENTA", TextBox1.Text, "" & Principal.EmpCodigo) > 0 Then
+            ElseIf sentFuncion.Validar_Tabla("CODVENTA", "DOCUMENTOSENTREGADOS", "CODVENTA", CStr(Val(TextBox1.Text)), "" & Principal.EmpCodigo) > 0 Then
                 Mensaje("Esta venta no se puede eliminar porque fue ingresada en la Planilla de Cobranza/Repartidor")
 
-            ElseIf sentFuncion.Validar_Tabla("CODVENTA", "DEVOLUCION", "CODVENTA", TextBox1.Text, "" & Principal.EmpCodigo) > 0 Then
+            ElseIf sentFuncion.Validar_Tabla("CODVENTA", "DEVOLUCION", "CODVENTA", CStr(Val(TextBox1.Text)), "" & Principal.EmpCodigo) > 0 Then
                 Mensaje("Esta venta no se puede eliminar porque tiene una Devolución")
 
             ElseIf sentFuncion.Validar_Tabla("F.CODVENTA", "FORMVENTAAJUSTE F", " EXISTS (SELECT CODASIENTO FROM MOVIASIENTOMOVI WHERE CODAJUSTE = F.CODAJUSTE) AND F.CODVENTA", "" & Val(TextBox1.Text) & "' --", "" & Principal.EmpCodigo) > 0 Then
