@@ -167,12 +167,11 @@ Partial Public Class VentasFarmaciaManuales
                     End If
                 End If
                 If node.Attributes.GetNamedItem("key").Value = "VentasColor1" Then
-                    ' Color.FromName gives a colour with every component zero when the name is not
-                    ' recognised.
-                    TopLeftColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString())
+                    ' A name that is no known colour is the hex ARGB that Color.Name gives for it.
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString())
                 End If
                 If node.Attributes.GetNamedItem("key").Value = "VentasColor2" Then
-                    BottomRightColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString())
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString())
                 End If
             End If
 
