@@ -8,7 +8,7 @@ Partial Public Class VentasMinoristas2015
 
     ''' <summary>
     ''' The colour names are kept in Color1 and Color2 because _Closing writes them to ElriVo.xml,
-    ''' and Configuraciones reads them back with Color.FromName.
+    ''' and Configuraciones reads them back with AColor.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
@@ -71,10 +71,10 @@ Partial Public Class VentasMinoristas2015
         For Each nodo As Xml.XmlNode In docXML("configuration")("Usuario")
             If nodo.Name = "add" Then
                 If nodo.Attributes.GetNamedItem("key").Value = "VentasColor1" Then
-                    TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString())
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "VentasColor2" Then
-                    BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString())
                 End If
             End If
         Next
