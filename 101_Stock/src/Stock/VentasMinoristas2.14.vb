@@ -516,10 +516,10 @@ Partial Public Class VentasMinoristas2
 
                                 If TextBox1.Text = "" Then
 
+                                    TextBox22.Text = Fecha1.FechaDate.AddDays(frecuencia)
                                     ' NumericUpDown rejects values outside its Minimum and Maximum
                                     ' with an exception.
                                     NumericUpDown1.Value = cantidadcuotas
-                                    TextBox22.Text = Fecha1.FechaDate.AddDays(frecuencia)
 
                                 Else
 
