@@ -164,6 +164,8 @@ Partial Public Class VentasMinoristas2015
             reporte.PrintOptions.ApplyPageMargins(margins)
         End If
         reporte.PrintToPrinter(1, False, 0, 0)
+        reporte.Close()
+        reporte.Dispose()
     End Sub
 
 
