@@ -435,10 +435,12 @@ Partial Public Class VentasMinoristas2
                 If Not IsNumeric(TxtMoneda4.Text) Then
                     Mensaje("Producto no tiene precio", WinPopup1)
                     TextBox9.Focus()
+                    Exit Sub
                 Else
                     If CDec(TxtMoneda4.Text) <= 0 Then
                         Mensaje("Producto no tiene precio", WinPopup1)
                         TextBox9.Focus()
+                        Exit Sub
                     Else
                         agregarDetalle()
                         TextBox9.Focus()
@@ -447,9 +449,11 @@ Partial Public Class VentasMinoristas2
             Else
                 If Not IsNumeric(TxtMoneda4.Text) Then
                     TxtMoneda4.Focus()
+                    Exit Sub
                 Else
                     If CDec(TxtMoneda4.Text) <= 0 Then
                         TxtMoneda4.Focus()
+                        Exit Sub
                     Else
                         agregarDetalle()
                         TextBox9.Focus()
