@@ -318,6 +318,7 @@ Partial Public Class VentasMinoristas2015
                     If preciolista < precioventalista Then
                         Mensaje("El precio ingresado no puede ser menor al precio de lista", WinPopup1)
                         TxtMoneda4.TextoSQL(precioventalista)
+                        preciolista = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
