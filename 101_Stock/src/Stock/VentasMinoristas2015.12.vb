@@ -237,10 +237,10 @@ Partial Public Class VentasMinoristas2015
                 Else
 
                     If TextBox1.Text = "" Then
+                        TextBox22.Text = Fecha1.FechaDate.AddDays(frecuencia)
                         ' Assigning outside the spinner's Minimum and Maximum raises
                         ' ArgumentOutOfRangeException.
                         NumericUpDown1.Value = cantidadcuotas
-                        TextBox22.Text = Fecha1.FechaDate.AddDays(frecuencia)
                     Else
                         NumericUpDown1.Value = 0
                         TextBox22.ResetText()
