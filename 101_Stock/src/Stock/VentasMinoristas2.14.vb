@@ -88,6 +88,8 @@ Partial Public Class VentasMinoristas2
                 If detVentas.Rows.Count = 0 Then
 
                     TextBox6.Enabled = True
+                    TextBox6.ReadOnly = False
+                    TxtMoneda1.ReadOnly = False
 
                 Else
 
