@@ -100,6 +100,8 @@ Partial Public Class VentasMinoristas2
             Else
 
                 dgDetalle.UnSelect(dgDetalle.CurrentRowIndex)
+                Linea = 0
+                EstadoDetalle = 0
                 TextBox9.Focus()
 
             End If
