@@ -100,7 +100,7 @@ Partial Public Class VentasCobro
         keyascii = CShort(Asc(e.KeyChar))
 
 
-        If keyascii <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        If keyascii <> 8 And TextBox5.Focused And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
 
             TextBox5.AppendText("/")
 
