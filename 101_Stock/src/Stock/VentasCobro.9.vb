@@ -422,8 +422,8 @@ Partial Public Class VentasCobro
         cantStr = cantStr.Replace(".", "")
         cantStr = cantStr.Replace(",", ".")
 
-        ' cantStr is a divisor in the price expression. Only the exact text "0" is replaced by 1.
-        If cantStr = "0" Then
+        ' cantStr is a divisor in the price expression. A zero value, as "0" or "0.00", is replaced by 1.
+        If Val(cantStr) = 0 Then
             cantStr = "1"
         End If
 
