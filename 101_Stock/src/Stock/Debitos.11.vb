@@ -603,13 +603,14 @@ Partial Public Class Debitos
             If CDate(TextBox22.Text) < CDate(TextBox5.Text) Then
                 Mensaje("Esta fecha no puede ser menor que la fecha del comprobante")
                 TextBox22.Focus()
+                Exit Sub
             End If
             If NumericUpDown1.Value < 0 Then
                 Mensaje("No ha definido la cantidad de cuotas")
                 NumericUpDown1.Focus()
             End If
-            ' Leaving the first due date regenerates the whole schedule, even after the warnings
-            ' above.
+            ' Leaving the first due date regenerates the whole schedule, even after the count
+            ' warning above.
             GeneraCuotas()
         Else
             Mensaje("La fecha introducida no es válida")
