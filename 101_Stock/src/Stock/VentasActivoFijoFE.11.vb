@@ -640,6 +640,7 @@ Partial Public Class VentasActivoFijoFE
             If CType(TextBox22.Text, Date) < CType(TextBox5.Text, Date) Then
                 Mensaje("Esta fecha no puede ser menor que la fecha del comprobante")
                 TextBox22.Focus()
+                Exit Sub
             End If
 
             If NumericUpDown1.Value < 0 Then
@@ -647,8 +648,8 @@ Partial Public Class VentasActivoFijoFE
                 NumericUpDown1.Focus()
 
             End If
-            ' The messages above do not stop generation: GeneraCuotas runs for any date that
-            ' parses, including one earlier than the invoice date.
+            ' The count message above does not stop generation: GeneraCuotas runs for any date
+            ' that parses and is not earlier than the invoice date.
             GeneraCuotas()
 
             'Se puede generar de una vez las cuotas a partir de la primer fecha
