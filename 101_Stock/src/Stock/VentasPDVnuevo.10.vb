@@ -497,12 +497,13 @@ Partial Public Class VentasPDVnuevo
             Mensaje("La fecha del 1er. vencimiento no puede quedar en blanco")
             TextBox22.Focus()
         End If
-        ' Every valid date regenerates the plan, replacing any rows edited by hand.
+        ' Every valid date not before the document date regenerates the plan, replacing rows edited by hand.
         If IsDate(TextBox22.Text) Then
             ' The first due date may not fall before the document date in TextBox5.
             If CDate(TextBox22.Text) < CDate(TextBox5.Text) Then
                 Mensaje("Esta fecha no puede ser menor que la fecha del comprobante")
                 TextBox22.Focus()
+                Exit Sub
             End If
             If NumericUpDown1.Value < 0 Then
                 Mensaje("No ha definido la cantidad de cuotas")
