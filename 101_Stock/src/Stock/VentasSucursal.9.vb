@@ -663,6 +663,7 @@ Namespace Stock
                 If CDate(TextBox22.Text) < CDate(TextBox5.Text) Then
                     Mensaje("Esta fecha no puede ser menor que la fecha del comprobante")
                     TextBox22.Focus()
+                    Exit Sub
 
                 End If
 
@@ -672,7 +673,7 @@ Namespace Stock
                 End If
 
                 ' Every validation of this date regenerates all installments, which discards
-                ' amounts or due dates edited by hand. The warnings above do not stop the
+                ' amounts or due dates edited by hand. The count warning above does not stop the
                 ' regeneration.
                 GeneraCuotas()
 
