@@ -517,6 +517,7 @@ Partial Public Class VentasTigre
             If CDate(TextBox22.Text) < CDate(TextBox5.Text) Then
                 Mensaje("Esta fecha no puede ser menor que la fecha del comprobante")
                 TextBox22.Focus()
+                Exit Sub
             End If
             If NumericUpDown1.Value < 0 Then
                 Mensaje("No ha definido la cantidad de cuotas")
