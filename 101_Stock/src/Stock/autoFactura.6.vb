@@ -93,10 +93,11 @@ Partial Public Class AutoFactura
 				' Converting through CDate rewrites the text in the current date format.
 				TextBox22.Text = CDate(TextBox22.Text)
 
-				' These warnings only move focus, so GeneraCuotas still runs for any valid date.
+				' A date before the voucher date stops here; the count warning only moves focus.
 				If CDate(TextBox22.Text) < CDate(TextBox5.Text) Then
 					Mensaje("Esta fecha no puede ser menor que la fecha del comprobante")
 					TextBox22.Focus()
+					Exit Sub
 				End If
 
 				If NumericUpDown1.Value < 0 Then
