@@ -406,6 +406,7 @@ Partial Public Class Debitos_FacturacionElectronica
             For m = 1 To detVentas.Rows.Count
 
                 madre = Cadenas.Extrae(detVentas.Rows(m - 1)("Codigo"), 1, 6)
+                ban = 0
 
                 For fila As Integer = 1 To detVentas2.Rows.Count
 
