@@ -501,6 +501,7 @@ Partial Public Class VentasPDVnuevo
             For m = 1 To detVentas.Rows.Count
 
                 Me.madre = Funcion.Cadenas.Extrae(detVentas.Rows(m - 1).Item("Codigo"), 1, 6)
+                Me.ban = 0
 
                 For i = 1 To detVentas2.Rows.Count
                     Me.madretabla = detVentas2.Rows(i - 1).Item("Codigo")
