@@ -378,6 +378,7 @@ Partial Public Class VentasSucursal
                 ' detVentas2 keeps one row per key. With no sales rows, detVentas2 is not rebuilt
                 ' and keeps its earlier content.
                 madre = Funcion.Cadenas.Extrae(detVentas.Rows(m - 1)("Codigo"), 1, 6)
+                ban = 0
 
                 For Item As Integer = 1 To detVentas2.Rows.Count
                     madretabla = detVentas2.Rows(Item - 1).Item("Codigo")
