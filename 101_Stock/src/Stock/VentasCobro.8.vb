@@ -351,6 +351,10 @@ Partial Public Class VentasCobro
         Suma1 = CDec(TxtMoneda14.Text)
         Suma2 = CDec(TxtMoneda12.Text)
 
+        If detCobranza.Rows.Count > 0 And Suma1 = Suma2 Then
+            CargarFormaPago = 3
+        End If
+
         If Suma1 <> Suma2 Then
             Mensaje("la suma de los importes no coinciden con el total de la factura")
             CargarFormaPago = 2
@@ -358,7 +362,7 @@ Partial Public Class VentasCobro
         End If
 
         ' Both checks above run even when the first one fails. The panel closes only if
-        ' CargarFormaPago is still 3 at this point.
+        ' CargarFormaPago is 3 at this point.
         If CargarFormaPago = 3 Then
             Panel1.Visible = False
             HabilitarPaneles()
