@@ -274,6 +274,13 @@ Partial Public Class VentasMayorista
                             numero = dr("ultimo") + 1
                             nomImpresora = dr("impresora")
                             rango2 = dr("RANGO2")
+                            If Val(numero) > Val(rango2) Then
+                                MessageBox.Show("No posee números disponibles para facturar." & vbNewLine &
+                                                "Comuníquese con su administrador.",
+                                                "ATENCIÓN", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                                TextBox3.Focus()
+                                Exit Sub
+                            End If
                             TextBox4.Text = ""
                             TextBox4.Text = numero
                         Loop
