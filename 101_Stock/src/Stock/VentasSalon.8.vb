@@ -123,6 +123,7 @@ Partial Public Class VentasSalon
                                 If precioIngresado < precioventalista Then
                                     Mensaje("El precio ingresado no puede ser menor al precio de lista", WinPopup1)
                                     TxtMoneda4.TextoSQL(precioventalista)
+                                    precioIngresado = precioventalista
                                     TxtMoneda4.Focus()
                                 End If
                             End If
@@ -262,6 +263,7 @@ Partial Public Class VentasSalon
                     If precioingresado < precioventalista Then
                         Mensaje("El precio ingresado no puede ser menor al precio de lista", WinPopup1)
                         TxtMoneda4.TextoSQL(precioventalista)
+                        precioingresado = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
