@@ -119,6 +119,7 @@ Partial Public Class VentasSalonMayoristas
                     If Precio < precioventalista Then
                         Mensaje("El precio ingresado no puede ser menor al precio de lista", WinPopup1)
                         TxtMoneda4.TextoSQL(precioventalista)
+                        Precio = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
