@@ -241,7 +241,7 @@ Partial Public Class VentasSalonMayoristas
             dtEnvase.Rows(Linea_9).Item("SubTotal") = TxtMoneda30.Text
             dtEnvase.Rows(Linea_9).Item("ControlarPeso") = Principal.funcion.Validar_Tabla("CONTROLARPESO", "ENVASE", "CODENVASE", TextBox19.Tag, Principal.EmpCodigo)
             dtEnvase.Rows(Linea_9).Item("ControlarStock") = Principal.funcion.Validar_Tabla("CONTROLARSTOCK", "ENVASE", "CODENVASE", TextBox19.Tag, Principal.EmpCodigo)
-            Linea_9 = 0
+            Linea_9 = -1
             EstadoDetalle9 = 0
         Else
             dtEnvase.Rows.Add(dtEnvase.NewRow)
