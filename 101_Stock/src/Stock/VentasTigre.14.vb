@@ -153,14 +153,14 @@ Partial Public Class VentasTigre
                             txtPrecio.Text = detPrecio.Rows(i)("precioventa")
                             preciosug = CDec(txtPrecio.Text)
                             j = 5
-                            Exit Select
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i)("codtipocliente") = tipocliente And detPrecio.Rows(i)("codmoneda") = TextBox6.Tag Then
                             txtPrecio.Text = detPrecio.Rows(i)("precioventa")
                             preciosug = CDec(txtPrecio.Text)
                             j = 5
-                            Exit Select
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i)("codtipocliente") = tipocliente And detPrecio.Rows(i)("codmoneda") = TextBox15.Tag Then
@@ -172,7 +172,7 @@ Partial Public Class VentasTigre
                             txtPrecio.Text = sentFuncion.Ajuste((auxprecio * dar) / dam, canDecimales)
                             preciosug = CDec(txtPrecio.Text)
                             j = 5
-                            Exit Select
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i)("codtipocliente") = tipocliente And detPrecio.Rows(i)("codmoneda") = TextBox16.Tag Then
@@ -181,7 +181,7 @@ Partial Public Class VentasTigre
                             txtPrecio.Text = sentFuncion.Ajuste((auxprecio * dar) / dam, canDecimales)
                             preciosug = CDec(txtPrecio.Text)
                             j = 5
-                            Exit Select
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(i)("codtipocliente") = tipocliente Then
