@@ -103,8 +103,8 @@ Partial Public Class VentasMinoristasCaja
                                 ' dvr_port stays 0, and both are passed to the printer call that
                                 ' way.
                                 If dvr > 0 Then
-                                    dvr_url = Principal.funcion.ExecuteScalar("SELECT IP_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " + Principal.SucCodigo.ToString + " AND [IP] = '" + Replace(Principal.IpMaquina, "'", "''") + "'")
-                                    dvr_port = Principal.funcion.ExecuteScalar("SELECT PUERTO_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " + Principal.SucCodigo.ToString + " AND [IP] = '" + Replace(Principal.IpMaquina, "'", "''") + "'")
+                                    dvr_url = Principal.funcion.ExecuteScalar("SELECT IP_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " + codSucursalPertenece.ToString + " AND [IP] = '" + Replace(Principal.IpMaquina, "'", "''") + "'")
+                                    dvr_port = Principal.funcion.ExecuteScalar("SELECT PUERTO_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " + codSucursalPertenece.ToString + " AND [IP] = '" + Replace(Principal.IpMaquina, "'", "''") + "'")
                                 End If
 
                                 ' This line compares rather than assigns twice, so ultimo is True
@@ -160,8 +160,8 @@ Partial Public Class VentasMinoristasCaja
                                 Dim dvr_port As Integer
 
                                 If dvr > 0 Then
-                                    dvr_url = Principal.funcion.ExecuteScalar("SELECT IP_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " + Principal.SucCodigo.ToString + "AND [IP] = '" + Replace(Principal.IpMaquina, "'", "''") + "'")
-                                    dvr_port = Principal.funcion.ExecuteScalar("SELECT PUERTO_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " + Principal.SucCodigo.ToString + "AND [IP] = '" + Replace(Principal.IpMaquina, "'", "''") + "'")
+                                    dvr_url = Principal.funcion.ExecuteScalar("SELECT IP_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " + codSucursalPertenece.ToString + "AND [IP] = '" + Replace(Principal.IpMaquina, "'", "''") + "'")
+                                    dvr_port = Principal.funcion.ExecuteScalar("SELECT PUERTO_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " + codSucursalPertenece.ToString + "AND [IP] = '" + Replace(Principal.IpMaquina, "'", "''") + "'")
                                 End If
 
                                 ' As in the credit loop, ultimo is True only on the final copy, so
@@ -186,8 +186,8 @@ Partial Public Class VentasMinoristasCaja
 
                         If dvr > 0 Then
                             Dim cobrador As String = Principal.funcion.Descripcion_Tabla("DESCOBRADOR", "COBRADOR", "NUMCOBRADOR", Principal.NumCobrador, Principal.EmpCodigo)
-                            dvr_url = Principal.funcion.ExecuteScalar("SELECT IP_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " + Principal.SucCodigo.ToString + "AND [IP] = '" + Replace(Principal.IpMaquina, "'", "''") + "'")
-                            dvr_port = Principal.funcion.ExecuteScalar("SELECT PUERTO_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " + Principal.SucCodigo.ToString + "AND [IP] = '" + Replace(Principal.IpMaquina, "'", "''") + "'")
+                            dvr_url = Principal.funcion.ExecuteScalar("SELECT IP_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " + codSucursalPertenece.ToString + "AND [IP] = '" + Replace(Principal.IpMaquina, "'", "''") + "'")
+                            dvr_port = Principal.funcion.ExecuteScalar("SELECT PUERTO_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " + codSucursalPertenece.ToString + "AND [IP] = '" + Replace(Principal.IpMaquina, "'", "''") + "'")
                             If RadioButton2.Checked = True Then
                                 Principal.informe.ComprobanteImpTkt_ELECTRONICOMCREDITO_NVR(Principal.nomImpresora, Val(TextBox1.Text), Principal.SucCodigo, cobrador, canDecimales, Principal.EmpCodigo, Principal.UsuCodigo, _
                                 TxtMoneda27.TxtMonedaBase, TxtMoneda25.TxtMonedaBase, puerto, CType(TxtMoneda34, TextBox).Text, Principal.NroTimbrado, Principal.FechaValidez, _
