@@ -382,8 +382,8 @@ Partial Public Class VentasMinoristasCaja
 
                                         Dim cobrador As String = funcion.Descripcion_Tabla("DESCOBRADOR", "COBRADOR", "NUMCOBRADOR", NumCobrador, EmpCodigo)
 
-                                        Dim ipDvr As String = funcion.ExecuteScalar("SELECT IP_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & SucCodigo & " AND [IP] = '" & IpMaquina & "'")
-                                        Dim puertoDvr As Integer = funcion.ExecuteScalar("SELECT PUERTO_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & SucCodigo & " AND [IP] = '" & IpMaquina & "'")
+                                        Dim ipDvr As String = funcion.ExecuteScalar("SELECT IP_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & codSucursalPertenece & " AND [IP] = '" & IpMaquina & "'")
+                                        Dim puertoDvr As Integer = funcion.ExecuteScalar("SELECT PUERTO_DVR FROM CONFIGURACION_NVR WHERE CODSUCURSAL = " & codSucursalPertenece & " AND [IP] = '" & IpMaquina & "'")
 
                                         If RadioButton2.Checked Then
                                             informe.ComprobanteImpTkt_ELECTRONICOMCREDITO_NVR(nomImpresora, Val(TextBox1.Text), SucCodigo, cobrador, canDecimales, EmpCodigo, UsuCodigo, Me.TxtMoneda27.TxtMonedaBase, TxtMoneda25.TxtMonedaBase, puerto, TxtMoneda34.Text, NroTimbrado, FechaValidez, FechaValidezInicio, diferencia, NumeroCaja, ipDvr, puertoDvr, IpMaquina, TxtMoneda1.TxtMonedaBase, "", TextBox3.Text.Trim)
