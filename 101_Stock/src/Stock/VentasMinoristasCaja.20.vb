@@ -95,7 +95,7 @@ Partial Public Class VentasMinoristasCaja
                     "CODTICKET",
                     "NUMTICKET",
                     "Buscar Ventas de la Balanza",
-                    " VB.CODSUCURSALPERTENECE = " & codSucursalPertenece & " AND  VB.ESTADO = 0 AND CONVERT(VARCHAR(10),FECHA, 103) BETWEEN '" & Fecha.ToShortDateString & "' AND '" & Fecha1.Text & "'  AND CODEMPRESA =",
+                    " VB.CODSUCURSALPERTENECE = " & codSucursalPertenece & " AND  VB.ESTADO = 0 AND CONVERT(DATETIME, CONVERT(VARCHAR(10),FECHA, 103), 103) BETWEEN CONVERT(DATETIME, '" & Fecha.ToShortDateString & "', 103) AND CONVERT(DATETIME, '" & Fecha1.Text & "', 103)  AND CODEMPRESA =",
                     "", "", "CONVERT(VARCHAR(10),FECHA, 103)", "Fecha", "CONVERT(VARCHAR(5),HORA , 108)", "Hora",
                     "",
                     "",
