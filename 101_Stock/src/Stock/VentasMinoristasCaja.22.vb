@@ -31,6 +31,7 @@ Partial Public Class VentasMinoristasCaja
 
                 'BUSCAR EN LA TABLA
 
+                Label57.Text = ""
                 If Val(ruc) >= 1000 Then
                     If guion > 0 Then
 
@@ -50,8 +51,6 @@ Partial Public Class VentasMinoristasCaja
                         TextBox2.Text = cliente.TextBox1.Text
                     End If
                 End If
-
-                Label57.Text = ""
 
                 Exit Sub
             End If
@@ -80,7 +79,7 @@ Partial Public Class VentasMinoristasCaja
                             Label57.Text = "ESTADO RUC : " + datos.EstadoRuc
                             TextBox2.Text = cliente.TextBox1.Text
 
-                            Mensaje("El cliente cuenta con un ESTADO : " + lbl_estado + " La facturacion continuaria", WinPopup1)
+                            Mensaje("El cliente cuenta con un ESTADO : " + datos.EstadoRucTxT + " La facturacion continuaria", WinPopup1)
                             CIUsa_chk = True
                         Else
                             Mensaje("No se puede continuar la FACTURACION ya que el CLIENTE se encuentra en ESTADO " + datos.EstadoRucTxT, WinPopup1)
@@ -167,7 +166,7 @@ Partial Public Class VentasMinoristasCaja
                             Label57.Text = "ESTADO RUC : " + datos.EstadoRuc
                             TextBox2.Text = cliente.TextBox1.Text
 
-                            Mensaje("El cliente cuenta con un ESTADO : " + lbl_estado + " La facturacion continuaria", WinPopup1)
+                            Mensaje("El cliente cuenta con un ESTADO : " + datos.EstadoRucTxT + " La facturacion continuaria", WinPopup1)
                             CIUsa_chk = True
                         Else
                             Mensaje("No se puede continuar la FACTURACION ya que el CLIENTE se encuentra en ESTADO " + datos.EstadoRucTxT, WinPopup1)
