@@ -265,6 +265,7 @@ Partial Public Class VentasMinoristasCaja
                 dtTDJRegalo.Rows(dtTDJRegalo.Rows.Count - 1)("CodTarjeta") = codtarejta
                 dtTDJRegalo.Rows(dtTDJRegalo.Rows.Count - 1)("NumTarjeta") = numtarjeta
                 dtTDJRegalo.Rows(dtTDJRegalo.Rows.Count - 1)("Monto") = vuelto
+                dtTDJRegalo.Rows(dtTDJRegalo.Rows.Count - 1)("CantDiaVen") = diasven
                 dtTDJRegalo.Rows(dtTDJRegalo.Rows.Count - 1)("CodDebito") = debito
                 dtTDJRegalo.Rows(dtTDJRegalo.Rows.Count - 1)("CodProducto") = CodProducto
 
