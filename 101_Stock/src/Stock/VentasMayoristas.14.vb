@@ -406,8 +406,9 @@ Partial Public Class VentasMayoristas
     Private Sub MakeDataSetEnvase()
         CompararEnvases()
         If EstadoDetalle9 = 2 Then
-            ' Linea_9 is used here as a zero-based row index, unlike Linea_2 and Linea_8, which
-            ' hold one-based row numbers and are read with "- 1".
+            ' Linea_9 is the grid's position in the filtered view; it is turned into the row's
+            ' zero-based index in dtEnvase, unlike Linea_2 and Linea_8, which are read with "- 1".
+            Linea_9 = dtEnvase.Rows.IndexOf(dtEnvase.DefaultView(Linea_9).Row)
             dtEnvase.Rows(Linea_9).Item("CodProducto") = TextBox13.Tag
             dtEnvase.Rows(Linea_9).Item("CodEnvase") = TextBox19.Tag
             dtEnvase.Rows(Linea_9).Item("NumEnvase") = TextBox19.Text
