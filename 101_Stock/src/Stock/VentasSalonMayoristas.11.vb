@@ -232,6 +232,7 @@ Partial Public Class VentasSalonMayoristas
         ' EstadoDetalle9 = 2 means a row was loaded for editing. Here it is overwritten in place
         ' and keeps its Lin. The mode is then reset so the next entry adds a new row.
         If EstadoDetalle9 = 2 Then
+            Linea_9 = dtEnvase.Rows.IndexOf(dtEnvase.DefaultView(Linea_9).Row)
             dtEnvase.Rows(Linea_9).Item("CodProducto") = TextBox13.Tag
             dtEnvase.Rows(Linea_9).Item("CodEnvase") = TextBox19.Tag
             dtEnvase.Rows(Linea_9).Item("NumEnvase") = TextBox19.Text
