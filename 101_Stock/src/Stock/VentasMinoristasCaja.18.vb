@@ -72,7 +72,7 @@ Partial Public Class VentasMinoristasCaja
             End If
         End If
         If TextBox9.Text.Substring(0, 1).Equals("A") Then
-
+            agregarDetalle()
         Else
             Try
                 Dim _pesoMinimo As Decimal = funcion.Descripcion_Tabla("''), (PESOMINIMO", "PRODUCTOS", "CODPRODUCTO", Val(TextBox9.Tag), EmpCodigo)
@@ -133,7 +133,6 @@ Partial Public Class VentasMinoristasCaja
             Catch ex As Exception
             End Try
         End If
-        agregarDetalle()
     End Sub
 
 #End Region
