@@ -130,7 +130,7 @@ Partial Public Class VentasMinoristasCaja
 
     Private Sub MonedaPredeterminada()
         Try
-            ' Any error is swallowed. The Finally block reports a missing default currency
+            ' Any error is shown. The Finally block reports a missing default currency
             ' whenever TextBox6 ends up empty.
             Dim ds As New DataSet
             ds = funcion.Predeterminado("CODMONEDA", "NUMMONEDA", "DESMONEDA", "MONEDA", EmpCodigo, "PRIORIDAD")
@@ -143,8 +143,8 @@ Partial Public Class VentasMinoristasCaja
             DecimalMoneda()
             DecimalCotizacion()
             MonedaCotizacion()
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             If TextBox6.Text = "" Then
                 Mensaje("No existe una moneda predeterminada, por favor ingrese una", WinPopup1)
