@@ -214,6 +214,7 @@ Partial Public Class VentasMayoristas
                                 If PU < precioventalista Then
                                     Mensaje("El precio ingresado no puede ser menor al precio de lista", WinPopup1)
                                     TxtMoneda4.TextoSQL(precioventalista)
+                                    PU = precioventalista
                                     TxtMoneda4.Focus()
                                 End If
                             End If
