@@ -415,6 +415,8 @@ no_tiket:
             ' TextBox6 can be edited only while the sale has no lines.
             If detVentas.Rows.Count = 0 Then
                 TextBox6.Enabled = True
+                TextBox6.ReadOnly = False
+                TxtMoneda1.ReadOnly = False
             Else
                 TextBox6.Enabled = False
             End If
