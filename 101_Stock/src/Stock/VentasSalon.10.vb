@@ -219,6 +219,7 @@ Partial Public Class VentasSalon
     ''' </summary>
     Private Sub GeneraCuotas()
         Limpiardetallepago()
+        If Not IsDate(TextBox22.Text) Then Exit Sub
         Dim importecuotas, Cuotas, maxitemcobro As Decimal
         Dim fechaini As DateTime = CDate(TextBox22.Text)
         ' With 0 or 1 instalment, a single row carries the full amount, numbered with the
