@@ -287,6 +287,7 @@ Partial Public Class VentasSalonMayoristas
     Private Sub GeneraCuotas()
         'Limpiar Detalle de Pago
         Limpiardetallepago()
+        If Not IsDate(TextBox22.Text) Then Exit Sub
         Dim f_vencimiento As Date, importex As Decimal, importec As Decimal, importe As Decimal
         f_vencimiento = TextBox22.Text
         ' Zero or one instalment gives a single row for the full amount, and its instalment number
@@ -497,8 +498,8 @@ Partial Public Class VentasSalonMayoristas
                             ' frecuencia days after Fecha1.
                             TextBox22.Text = Fecha1.FechaDate.AddDays(Convert.ToDouble(frecuencia))
                         Else
-                            ' A saved sale with no instalments gets 0, which GeneraCuotas treats
-                            ' as a single instalment.
+                            ' A saved sale with no instalments gets 0 and no due date, so
+                            ' GeneraCuotas generates none.
                             NumericUpDown1.Value = 0
                             TextBox22.ResetText()
                         End If
