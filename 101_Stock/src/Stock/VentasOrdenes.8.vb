@@ -387,8 +387,8 @@ Partial Public Class VentasOrdenes
                 If TextBox1.Text = "" Then
                     ' A new record with no instalments starts with cantidadcuotas instalments, the
                     ' first due frecuencia days after the invoice date.
-                    NumericUpDown1.Value = cantidadcuotas
                     TextBox22.Text = Fecha1.FechaDate.AddDays(frecuencia)
+                    NumericUpDown1.Value = cantidadcuotas
                 Else
                     NumericUpDown1.Value = 0
                     TextBox22.ResetText()
