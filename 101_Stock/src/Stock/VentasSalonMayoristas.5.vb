@@ -475,8 +475,8 @@ Partial Public Class VentasSalonMayoristas
                 DgCuotas.CurrentCell = actual
             Else
                 If TextBox1.Text = "" Then
-                    Me.NumericUpDown1.Value = cantidadcuotas
                     Me.TextBox22.Text = Fecha1.FechaDate.AddDays(frecuencia)
+                    Me.NumericUpDown1.Value = cantidadcuotas
                 Else
                     Me.NumericUpDown1.Value = 0
                     Me.TextBox22.ResetText()
