@@ -117,6 +117,7 @@ Partial Public Class VentasConsignacion
             ' An empty printer name stops printing here.
             If nomImpresora = "" Then
                 Mensaje("No ha seleccionado una impresora")
+                frm.Dispose()
                 Exit Sub
             End If
             PrintReport(nomImpresora)
@@ -142,6 +143,8 @@ Partial Public Class VentasConsignacion
         rptDocument.PrintOptions.PrinterName = printerName
         ' Prints one uncollated copy. Pages 0 to 0 means all pages.
         rptDocument.PrintToPrinter(1, False, 0, 0)
+        rptDocument.Close()
+        rptDocument.Dispose()
     End Sub
 
     Private Sub PrintReport2(printerName As String)
@@ -221,7 +224,7 @@ Partial Public Class VentasConsignacion
                         descuento = cantidad * precio * Porciento / 100
                         descuento = Math.Round(descuento, candecimales)
                         detVentas.Rows(x)("Descuento") = descuento
-                        detVentas.Rows(x)("precioventaneto") = detVentas.Rows(x)("precioventabruto") - descuento
+                        detVentas.Rows(x)("precioventaneto") = detVentas.Rows(x)("precioventabruto") - Math.Round(precio * Porciento / 100, candecimales)
 
                         ' Totals are rebuilt after each line, so only the last call reflects every
                         ' line.
@@ -365,6 +368,7 @@ Partial Public Class VentasConsignacion
                             detPrecio.Rows(i)("codprioridad") = TextBox14.Tag Then
                             precio = detPrecio.Rows(i)("precioventa")
                             resto = 5
+                            Exit For
                         End If
                     ' Pass 2 drops the priority condition.
                     Case 2
@@ -372,6 +376,7 @@ Partial Public Class VentasConsignacion
                             detPrecio.Rows(i)("codmoneda") = TextBox6.Tag Then
                             precio = detPrecio.Rows(i)("precioventa")
                             resto = 5
+                            Exit For
                         End If
                     ' Pass 3 takes a price in TextBox15's currency and divides it by the
                     ' TxtMoneda1 rate. A rate of 0 throws DivideByZeroException.
@@ -384,6 +389,7 @@ Partial Public Class VentasConsignacion
                             precio = 0
                             precio = precioaux / cotizac
                             resto = 5
+                            Exit For
                         End If
                     ' Pass 4 does the same with TextBox16's currency and the TxtMoneda2 rate.
                     Case 4
@@ -395,6 +401,7 @@ Partial Public Class VentasConsignacion
                             precio = 0
                             precio = precioaux / cotizac
                             resto = 5
+                            Exit For
                         End If
 
                     ' Pass 5 takes any currency for the customer type and converts it through the
