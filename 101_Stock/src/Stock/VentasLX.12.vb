@@ -432,6 +432,7 @@ Partial Public Class VentasLX
                         confirmarVentaMercaderiaStockNegativo(cant)
                         If sino = "NO" Or sino = "" Then
                             TxtMoneda3.Focus()
+                            dr.Close()
                             Exit Sub
                         End If
 
@@ -442,6 +443,7 @@ Partial Public Class VentasLX
                             If sentFuncion.Entrar_OpciondeMenu(k.TextBox2.Tag, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
                                 MsgBox("Acceso Denegado... Usted no puede Autorizar esta Operacion Verifique con el Administrador !!!", MsgBoxStyle.Critical, "Control de Acceso")
                                 TextBox9.Focus()
+                                dr.Close()
                                 Exit Sub
                             Else
                                 ' Records the authorized shortfall and the supervisor who approved
@@ -452,6 +454,7 @@ Partial Public Class VentasLX
                             End If
                         Else
                             TextBox9.Focus()
+                            dr.Close()
                             Exit Sub
                         End If
                     Else
