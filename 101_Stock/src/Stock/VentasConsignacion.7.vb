@@ -195,6 +195,7 @@ Partial Public Class VentasConsignacion
     Private Sub btAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAceptar.Click
         Dim contador As Integer
         contador = detcobranza.Rows.Count
+        CargarFormaPago = 3
         ' An empty plan and a sum mismatch are checked independently, so both messages can appear.
         If detcobranza.Rows.Count = 0 Then
             Call Mensaje("El comprobante número " & Me.TextBox4.Text & " no contiene cuotas a Pagar ")
@@ -212,8 +213,7 @@ Partial Public Class VentasConsignacion
             NumericUpDown1.Focus()
 
         End If
-        ' The panel only closes if CargarFormaPago is already 3. Neither check above sets it back
-        ' to 3, so after a failed check it stays 2 until something else sets it (btCancelar does).
+        ' The panel closes only if neither check above set CargarFormaPago to 2.
         If CargarFormaPago = 3 Then
             Panel1.Visible = False
             HabilitarPaneles()
