@@ -479,11 +479,12 @@ Partial Public Class VentasConsignacion
                 If IsDate(TextBox22.Text) Then
                     Me.TextBox22.Text = CDate(TextBox22.Text)
 
-                    ' The messages here do not stop processing: GeneraCuotas still runs after a
-                    ' date earlier than the document date or an undefined instalment count.
+                    ' A date earlier than the document date stops here; GeneraCuotas still runs
+                    ' after an undefined instalment count.
                     If CDate(Me.TextBox22.Text) < CDate(Me.TextBox5.Text) Then
                         Call Mensaje("Esta fecha no puede ser menor que la fecha del comprobante")
                         Me.TextBox22.Focus()
+                        Exit Sub
                     End If
                     If Me.NumericUpDown1.Value < 0 Then
                         Call Mensaje("No ha definido la cantidad de cuotas")
