@@ -602,6 +602,8 @@ Partial Public Class VentasLX
         reportFac.PrintOptions.PrinterName = nomImpresora
         ' Prints one uncollated copy. Page bounds 0, 0 mean all pages.
         reportFac.PrintToPrinter(1, False, 0, 0)
+        reportFac.Close()
+        reportFac.Dispose()
     End Sub
 
     Private Sub cmdBuscar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBuscar.Click
