@@ -403,6 +403,8 @@ Partial Public Class VentasLX
         reporte.PrintOptions.PrinterName = nomImpresora
         ' Prints one copy of all pages (0, 0 means no page range), without collation.
         reporte.PrintToPrinter(1, False, 0, 0)
+        reporte.Close()
+        reporte.Dispose()
     End Sub
 
     ''' <summary>
