@@ -399,6 +399,8 @@ Partial Public Class VentasConsignacion
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
+        comprobanteRem.Close()
+        comprobanteRem.Dispose()
         Mensaje("Imprimiendo Nota de Remisión...")
 
     End Sub
@@ -433,6 +435,8 @@ Partial Public Class VentasConsignacion
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
+        comprobanteNuevoV.Close()
+        comprobanteNuevoV.Dispose()
         Mensaje("Imprimiendo Factura...")
     End Sub
 
