@@ -206,7 +206,7 @@ Partial Public Class VentasSucursal
             Me.Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, EmpCodigo)
 
             TextBox17.Text = sentVentas.recuperarTimbrado(txtNumSucursal.Tag, TextBox3.Tag, IpMaquina, EmpCodigo)
-            If TextBox17.Text = 0 Or TextBox17.Text = "" Then
+            If TextBox17.Text = "" OrElse TextBox17.Text = 0 Then
                 Mensaje("Este comprobante no tiene asignado un nro de Timbrado, por favor verifique")
                 TextBox3.Text = ""
                 TextBox3.Tag = 0
