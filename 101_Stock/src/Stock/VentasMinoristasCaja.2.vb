@@ -24,8 +24,7 @@ Partial Public Class VentasMinoristasCaja
         ' changes. Color1 and Color2 hold what _Closing writes to the settings file.
         Me.Refresh()
         ' Color.Name gives the known name for named colours and hex ARGB text for others.
-        ' Configuraciones reads the value back with Color.FromName, which maps only known names
-        ' back to the same colour.
+        ' Configuraciones reads the value back with AColor, which takes both.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -75,10 +74,10 @@ Partial Public Class VentasMinoristasCaja
         For Each data In doc("configuration")("Usuario")
             If data.Name = "add" Then
                 If data.Attributes.GetNamedItem("key").Value = "VentasColor1" Then
-                    TopLeftColor.Color = Drawing.Color.FromName(data.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(data.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If data.Attributes.GetNamedItem("key").Value = "VentasColor2" Then
-                    BottomRightColor.Color = Drawing.Color.FromName(data.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(data.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
