@@ -256,6 +256,7 @@ Partial Public Class VentasFarmaciaManuales
                             If precio4 < precioventalista Then
                                 Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                                 TxtMoneda4.TextoSQL(precioventalista)
+                                precio4 = precioventalista
                                 TxtMoneda4.Focus()
                             End If
                         End If
@@ -334,6 +335,7 @@ Partial Public Class VentasFarmaciaManuales
                     If precio4 < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.TextoSQL(precioventalista)
+                        precio4 = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
