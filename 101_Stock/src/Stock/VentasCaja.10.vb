@@ -183,6 +183,7 @@ Partial Public Class VentasCaja
                             If precioLinea < precioventalista Then
                                 Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                                 Me.TxtMoneda4.TextoSQL(precioventalista)
+                                precioLinea = precioventalista
                                 Me.TxtMoneda4.Focus()
                             End If
                         End If
