@@ -247,6 +247,7 @@ Partial Public Class VentasOrdenes
                     If descuentoTotalItem < precioventalista Then
                         Mensaje("El precio ingresado no puede ser menor al precio de lista", WinPopup1)
                         TxtMoneda4.TextoSQL(precioventalista)
+                        descuentoTotalItem = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
