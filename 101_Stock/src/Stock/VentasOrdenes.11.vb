@@ -115,6 +115,7 @@ Partial Public Class VentasOrdenes
                     If plista < precioventalista Then
                         Mensaje("El precio ingresado no puede ser menor al precio de lista", WinPopup1)
                         TxtMoneda4.TextoSQL(precioventalista)
+                        plista = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
