@@ -201,6 +201,7 @@ Partial Public Class Ventas_modifica
                     If PrecioUnitario < precioventalista Then
                         Mensajes("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.TextoSQL(precioventalista)
+                        PrecioUnitario = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
