@@ -257,6 +257,7 @@ Partial Public Class VentasManual
                     If precioventa < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.TextoSQL(precioventalista)
+                        precioventa = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
