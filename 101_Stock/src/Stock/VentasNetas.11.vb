@@ -378,6 +378,7 @@ Partial Public Class VentasNetas
                     If pre0 < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.TextoSQL(precioventalista)
+                        pre0 = precioventalista
                         TxtMoneda4.Focus()
                     Else
                     End If
