@@ -373,6 +373,7 @@ Partial Public Class VentasSucursal
                 If PreciProducto < precioventalista Then
                     Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                     TxtMoneda4.TextoSQL(precioventalista)
+                    PreciProducto = precioventalista
                     TxtMoneda4.Focus()
                 End If
             End If
