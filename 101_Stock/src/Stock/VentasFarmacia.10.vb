@@ -250,6 +250,7 @@ Partial Public Class VentasFarmacia
                         If precioventa < Me.precioventalista Then
                             Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                             TxtMoneda4.TextoSQL(Me.precioventalista)
+                            precioventa = Me.precioventalista
                             TxtMoneda4.Focus()
                         End If
                     End If
@@ -324,6 +325,7 @@ Partial Public Class VentasFarmacia
                     If precioventa < Me.precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.TextoSQL(Me.precioventalista)
+                        precioventa = Me.precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
