@@ -231,6 +231,7 @@ Partial Public Class VentasPuntoCambio
                     If precioI < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.TextoSQL(precioventalista)
+                        precioI = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
