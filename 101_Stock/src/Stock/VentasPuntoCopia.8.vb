@@ -351,6 +351,7 @@ Partial Public Class VentasPuntoCopia
                     If precio < Me.precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         Me.TxtMoneda4.TextoSQL(Me.precioventalista)
+                        precio = Me.precioventalista
                         Me.TxtMoneda4.Focus()
                     End If
 
