@@ -59,6 +59,7 @@ Partial Public Class Debitos
                     If precio < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.TextoSQL(precioventalista)
+                        precio = precioventalista
                         Me.TxtMoneda4.Focus()
                     End If
                 End If
