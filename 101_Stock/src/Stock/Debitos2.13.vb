@@ -378,6 +378,7 @@ Partial Public Class Debitos2
                     If importeunitario < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.TextoSQL(precioventalista)
+                        importeunitario = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
