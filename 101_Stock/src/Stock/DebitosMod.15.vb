@@ -323,6 +323,7 @@ Partial Public Class DebitosMod
                     If precio < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.TextoSQL(precioventalista)
+                        precio = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
