@@ -333,6 +333,7 @@ Partial Public Class Debitos_FacturacionElectronica
                     If precio < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.TextoSQL(precioventalista)
+                        precio = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
