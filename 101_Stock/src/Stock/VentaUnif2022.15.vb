@@ -314,6 +314,7 @@ Partial Public Class VentaUnif2022
                     If SinIvaMone < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtProductoPrecio.Text = precioventalista
+                        SinIvaMone = precioventalista
                         TxtProductoPrecio.Focus()
                     Else
                         If SinIvaMone <> precioventalista Then
