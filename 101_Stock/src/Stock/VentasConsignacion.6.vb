@@ -469,7 +469,7 @@ Partial Public Class VentasConsignacion
         ' conversion in MakeDataSetCobranza.
         If TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
-            TxtMoneda16.Focus()
+            TxtMoneda13.Focus()
             Exit Function
         End If
 
