@@ -366,7 +366,7 @@ Partial Public Class Ventas_modifica
     Private Function agregarNuevaCuota()
         If TxtMoneda13.Text.Length = 0 Then
             Mensajes("Debe cargar importe de Cuota")
-            TxtMoneda16.Focus()
+            TxtMoneda13.Focus()
         Else
             If Me.TextBox25.Text.Length = 0 Then
                 Mensajes("Ingrese Fecha de Vencimiento")
