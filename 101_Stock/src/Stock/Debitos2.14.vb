@@ -77,7 +77,7 @@ Partial Public Class Debitos2
         ' rebuilt.
         If TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
-            TxtMoneda16.Focus()
+            TxtMoneda13.Focus()
             Exit Function
         End If
         If TextBox25.Text.Length = 0 Then
