@@ -75,7 +75,7 @@ Partial Public Class DebitosMod
     Private Function agregarNuevaCuota()
         If txtmoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
-            txtmoneda16.Focus()
+            txtmoneda13.Focus()
         ElseIf TextBox25.Text.Length = 0 Then
             Mensaje("Ingrese Fecha de Vencimiento")
             TextBox25.Focus()
