@@ -69,11 +69,10 @@ Partial Public Class Debitos_FacturacionElectronica
             EstadoDetalle2 = 2
         End Function
         Private Function agregarNuevaCuota()
-            ' The amount is checked before the due date, and focus goes back to the instalment
-            ' number field.
+            ' The amount is checked before the due date, and focus goes to the missing field.
             If TxtMoneda13.Text.Length = 0 Then
                 Mensaje("Debe cargar importe de Cuota")
-                TxtMoneda16.Focus()
+                TxtMoneda13.Focus()
                 Exit Function
             End If
 
