@@ -448,7 +448,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         ' and the totals are recomputed.
         If TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
-            TxtMoneda16.Focus()
+            TxtMoneda13.Focus()
         Else
             If TextBox25.Text.Length = 0 Then
                 Mensaje("Ingrese Fecha de Vencimiento")
