@@ -411,7 +411,7 @@ Partial Public Class VentasCaja
         ' and focus goes to the missing field.
         If Me.TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
-            Me.TxtMoneda16.Focus()
+            Me.TxtMoneda13.Focus()
         Else
             If Me.TextBox25.Text.Length = 0 Then
                 Mensaje("Ingrese Fecha de Vencimiento")
