@@ -25,7 +25,7 @@ Partial Public Class VentasFarmacia
     Private Function agregarNuevaCuota()
         If TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
-            TxtMoneda16.Focus()
+            TxtMoneda13.Focus()
         ElseIf TextBox25.Text.Length = 0 Then
             Mensaje("Ingrese Fecha de Vencimiento")
             TextBox25.Focus()
@@ -393,13 +393,14 @@ Partial Public Class VentasFarmacia
             If CType(TextBox22.Text, Date) < CType(TextBox5.Text, Date) Then
                 Mensaje("Esta fecha no puede ser menor que la fecha del comprobante")
                 TextBox22.Focus()
+                Exit Sub
             End If
             If NumericUpDown1.Value < 0 Then
                 Mensaje("No ha definido la cantidad de cuotas")
                 NumericUpDown1.Focus()
             End If
-            ' GeneraCuotas runs for any valid date. The two checks above only show a message and
-            ' move focus; they don't stop the run.
+            ' GeneraCuotas runs for any valid date not before the invoice date. The count check
+            ' above only shows a message and moves focus; it doesn't stop the run.
             GeneraCuotas()
         Else
             Mensaje("La fecha introducida no es válida")
