@@ -22,7 +22,7 @@ Partial Public Class VentasFarmaciaManuales
         ' rebound to the grid and totalled again.
         If Me.TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
-            TxtMoneda16.Focus()
+            TxtMoneda13.Focus()
             Exit Function
         End If
 
@@ -488,11 +488,12 @@ Partial Public Class VentasFarmaciaManuales
             TextBox22.Focus()
         End If
         If IsDate(TextBox22.Text) Then
-            ' These checks only warn. Generation still runs whenever the text parses as a date,
-            ' even if it falls before the invoice date.
+            ' A date before the invoice date stops here. The count check only warns; generation
+            ' still runs for any other valid date.
             If CDate(TextBox22.Text) < CDate(TextBox5.Text) Then
                 Mensaje("Esta fecha no puede ser menor que la fecha del comprobante")
                 TextBox22.Focus()
+                Exit Sub
             End If
             If NumericUpDown1.Value < 0 Then
                 Mensaje("No ha definido la cantidad de cuotas")
