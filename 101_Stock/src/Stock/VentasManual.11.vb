@@ -235,6 +235,7 @@ Partial Public Class VentasManual
     End Sub
 
     Private Sub btAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAceptar.Click
+        CargarFormaPago = 3
         Dim cant As Integer = detCobranza.Rows.Count
         If detCobranza.Rows.Count = 0 Then
             Mensaje("El comprobante número " & TextBox4.Text & " no contiene cuotas a Pagar ")
@@ -244,8 +245,8 @@ Partial Public Class VentasManual
 
         Dim ImporteCobra = CDec(TxtMoneda14.Text)
         Dim TotalFactura = CDec(TxtMoneda12.Text)
-        ' Either failed check sets CargarFormaPago to 2. The panel closes only when it is 3, and
-        ' btCancelar sets it to 3.
+        ' Each click starts from 3, and either failed check sets CargarFormaPago to 2. The panel
+        ' closes only when it is 3.
         If ImporteCobra <> TotalFactura Then
             Mensaje("la suma de los importes no coinciden con el total de la factura")
             CargarFormaPago = 2
@@ -515,11 +516,12 @@ Partial Public Class VentasManual
         End If
 
         If IsDate(TextBox22.Text) = True Then
-            ' These checks only warn and move focus. GeneraCuotas runs whenever the text parses as
-            ' a date.
+            ' A date before the invoice date stops here. The count check only warns and moves
+            ' focus; GeneraCuotas runs for any other valid date.
             If CDate(TextBox22.Text) < CDate(TextBox5.Text) Then
                 Mensaje("Esta fecha no puede ser menor que la fecha del comprobante")
                 TextBox22.Focus()
+                Exit Sub
             End If
             If NumericUpDown1.Value < 0 Then
                 Mensaje("No ha definido la cantidad de cuotas")
