@@ -223,7 +223,7 @@ Partial Public Class Debitos
     Private Function agregarNuevaCuota()
         If TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
-            TxtMoneda16.Focus()
+            TxtMoneda13.Focus()
         Else
             If TextBox25.Text.Length = 0 Then
                 Mensaje("Ingrese Fecha de Vencimiento")
@@ -403,6 +403,7 @@ Partial Public Class Debitos
     End Sub
 
     Private Sub btAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAceptar.Click
+        CargarFormaPago = 3
         Dim cf As Integer = detCobranza.Rows.Count
         ' Each failed check sets CargarFormaPago to 2. Only a value of 3 closes the panel.
         If detCobranza.Rows.Count = 0 Then
