@@ -31,7 +31,7 @@ Partial Public Class VentaUnif2022
     Private Sub AgregarNuevaCuota()
         If TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
-            TxtMoneda16.Focus()
+            TxtMoneda13.Focus()
             Exit Sub
         End If
         If TextBox25.Text.Length = 0 Then
@@ -195,6 +195,7 @@ Partial Public Class VentaUnif2022
     End Sub
 
     Private Sub BtAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtAceptar.Click, Button5.Click, Button7.Click
+        CargarFormaPago = 3
         Dim somacuota, totalcobranza As Decimal
         Dim Item As Integer = DetCobranza.Rows.Count
 
