@@ -175,7 +175,7 @@ Partial Public Class VentasTigre
     Private Function agregarNuevaCuota()
         If TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
-            TxtMoneda16.Focus()
+            TxtMoneda13.Focus()
             Exit Function
         End If
         If TextBox25.Text.Length = 0 Then
@@ -349,6 +349,7 @@ Partial Public Class VentasTigre
     End Sub
 
     Private Sub btAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAceptar.Click
+        CargarFormaPago = 3
         Dim cantid As Integer
         cantid = detCobranza.Rows.Count
         If detCobranza.Rows.Count = 0 Then
