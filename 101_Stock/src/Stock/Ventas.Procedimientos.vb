@@ -416,6 +416,7 @@ Partial Public Class Ventas
     End Sub
 
     Private Sub btAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAceptar.Click
+        CargarFormaPago = 3
         Dim contador As Integer
         contador = detcobranza.Rows.Count
         ' An empty plan and a sum mismatch are checked independently, so both messages can appear.
@@ -435,8 +436,7 @@ Partial Public Class Ventas
             NumericUpDown1.Focus()
 
         End If
-        ' The panel only closes if CargarFormaPago is already 3. Neither check above sets it back
-        ' to 3, so after a failed check it stays 2 until something else sets it (btCancelar does).
+        ' The panel closes only if neither check above set CargarFormaPago to 2.
         If CargarFormaPago = 3 Then
             Panel1.Visible = False
             HabilitarPaneles()
