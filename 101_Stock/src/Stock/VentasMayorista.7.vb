@@ -189,6 +189,7 @@ Partial Public Class VentasMayorista
         End If
     End Sub
     Private Sub btAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAceptar.Click
+        CargarFormaPago = 3
         Dim t As Integer
         Dim total_cobranza, total_factura As Decimal
         t = detCobranza.Rows.Count
