@@ -209,6 +209,7 @@ Partial Public Class VentasNetas
     End Sub
 
     Private Sub btAceptar_Click(sender As Object, e As System.EventArgs) Handles btAceptar.Click
+        CargarFormaPago = 3
         Dim cantcuota As Integer
         Dim totCuota As Decimal
         Dim totFact As Decimal
