@@ -291,6 +291,7 @@ Partial Public Class VentasPDVnuevo
     ''' keeps the plan open for correction.
     ''' </summary>
     Private Sub btAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAceptar.Click
+        CargarFormaPago = 3
         Dim cant As Integer
         Dim sumaCuotas As Decimal
         Dim importe As Decimal
