@@ -352,6 +352,7 @@ Partial Public Class VentasPunto
     End Sub
 
     Private Sub btAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAceptar.Click
+        CargarFormaPago = 3
 
         Dim canCuotas As Integer
         Dim ImporteCuotas As Decimal
@@ -362,7 +363,7 @@ Partial Public Class VentasPunto
             ImporteCuotas = TxtMoneda14.Text
             importeFactura = TxtMoneda12.Text
             ' The totals are compared exactly as Decimals. On a mismatch CargarFormaPago becomes
-            ' 2, which keeps the panel open. It closes only when CargarFormaPago is already 3.
+            ' 2, which keeps the panel open. It closes only when CargarFormaPago is still 3.
             If ImporteCuotas <> importeFactura Then
                 Mensaje("la suma de los importes no coinciden con el total de la factura")
                 CargarFormaPago = 2
