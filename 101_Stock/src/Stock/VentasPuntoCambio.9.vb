@@ -84,10 +84,11 @@ Partial Public Class VentasPuntoCambio
     ''' <summary>
     ''' Accept works only when the instalment sum in TxtMoneda14 equals the invoice total in
     ''' TxtMoneda12. On a mismatch, CargarFormaPago becomes 2 and the panel stays open. With
-    ''' instalment rows present, the panel closes only if CargarFormaPago is already 3. With no
+    ''' instalment rows present, the panel closes only if CargarFormaPago is still 3. With no
     ''' rows, it always closes.
     ''' </summary>
     Private Sub btAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAceptar.Click
+        CargarFormaPago = 3
         If detCobranza.Rows.Count <> 0 Then
             Dim canRegDetalle As Integer = detCobranza.Rows.Count
             Dim totimporte, totaCobranza As Decimal
