@@ -235,6 +235,7 @@ Partial Public Class VentasPuntoCopia
     End Sub
 
     Private Sub btAceptar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btAceptar.Click
+        CargarFormaPago = 3
         Dim totcuotas, totfac As Decimal
 
         ' An empty plan closes the panel with no total check.
