@@ -381,6 +381,7 @@ Namespace Stock
 
 
         Private Sub btAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAceptar.Click
+            CargarFormaPago = 3
 
             Dim NroCuotas As Integer = detCobranza.Rows.Count
 
@@ -389,8 +390,8 @@ Namespace Stock
             If detCobranza.Rows.Count = 0 Then
                 Mensaje("El comprobante número " & TextBox4.Text & " no contiene cuotas a Pagar ")
 
-                ' CargarFormaPago = 2 keeps the panel open. This handler never sets it to 3, so
-                ' the panel closes only if it was already 3.
+                ' CargarFormaPago = 2 keeps the panel open. Each click starts from 3, so the
+                ' panel closes once both checks pass.
                 CargarFormaPago = 2
 
                 NumericUpDown1.Focus() 'Para que no salga del formato
