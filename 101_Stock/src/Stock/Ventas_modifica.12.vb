@@ -54,6 +54,7 @@ Partial Public Class Ventas_modifica
     End Sub
 
     Private Sub btAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAceptar.Click
+        CargarFormaPago = 3
         If cmdGrabar.Enabled Then
             If detCobranza.Rows.Count = 0 Then
                 Panel1.Visible = False
@@ -69,8 +70,8 @@ Partial Public Class Ventas_modifica
                     CargarFormaPago = 2
                     NumericUpDown1.Focus()
                 End If
-                ' The payment panel closes only when CargarFormaPago is 3, the value set on cancel
-                ' or elsewhere.
+                ' The payment panel closes only when CargarFormaPago is still 3, the value each
+                ' click starts from.
                 If CargarFormaPago = 3 Then
                     Panel1.Visible = False
                     HabilitarPaneles()
