@@ -296,6 +296,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
     End Sub
 
     Private Sub BtAceptar_Click(sender As Object, e As System.EventArgs) Handles BtAceptar.Click, Button5.Click, Button7.Click
+        CargarFormaPago = 3
 
         Dim canti As Integer = Me.detCobranza.Rows.Count
 
