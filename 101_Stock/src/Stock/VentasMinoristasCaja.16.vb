@@ -335,7 +335,9 @@ Partial Public Class VentasMinoristasCaja
         ' Si se seleccionó Cambio
         '
         If EstadoDetalle9 = 2 Then
-            ' Here Linea_9 is a zero-based row index, unlike Linea_8, which is one-based.
+            ' Linea_9 is the grid's position in the filtered view; it is turned into the row's
+            ' zero-based index in dtEnvase, unlike Linea_8, which is one-based.
+            Linea_9 = dtEnvase.Rows.IndexOf(dtEnvase.DefaultView(Linea_9).Row)
             dtEnvase.Rows(Linea_9)("CodProducto") = TextBox13.Tag
             dtEnvase.Rows(Linea_9)("CodEnvase") = TextBox19.Tag
             dtEnvase.Rows(Linea_9)("NumEnvase") = TextBox19.Text
