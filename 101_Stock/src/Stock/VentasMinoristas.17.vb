@@ -224,7 +224,7 @@ Partial Public Class VentasMinoristas
             dtEnvase.Rows(Linea_9)("ControlarPeso") = funcion.Validar_Tabla("CONTROLARPESO", "ENVASE", "CODENVASE", CStr(TextBox19.Tag), EmpCodigo)
             dtEnvase.Rows(Linea_9)("ControlarStock") = funcion.Validar_Tabla("CONTROLARSTOCK", "ENVASE", "CODENVASE", CStr(TextBox19.Tag), EmpCodigo)
             dtEnvase.Rows(Linea_9)("LOTE") = TextBox21.Text
-            Linea_9 = 0
+            Linea_9 = -1
             EstadoDetalle9 = 0
         Else
             dtEnvase.Rows.Add(dtEnvase.NewRow)
