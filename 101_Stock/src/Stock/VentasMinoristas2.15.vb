@@ -93,7 +93,7 @@ Partial Public Class VentasMinoristas2
             filaEnvase("SubTotal") = CStr(TxtMoneda30.Text)
             filaEnvase("ControlarPeso") = funcion.Validar_Tabla("CONTROLARPESO", "ENVASE", "CODENVASE", TextBox19.Tag, EmpCodigo)
             filaEnvase("ControlarStock") = funcion.Validar_Tabla("CONTROLARSTOCK", "ENVASE", "CODENVASE", TextBox19.Tag, EmpCodigo)
-            Linea_9 = 0
+            Linea_9 = -1
             EstadoDetalle9 = 0
         Else
             Me.dtEnvase.Rows.Add(Me.dtEnvase.NewRow)
