@@ -26,7 +26,7 @@ Partial Public Class VentasMinoristas2015
             dtEnvase.DefaultView(Linea_9).Row.Item("ControlarStock") = funcion.Validar_Tabla("CONTROLARSTOCK", "ENVASE", "CODENVASE", TextBox19.Tag, EmpCodigo)
             dtEnvase.DefaultView(Linea_9).Row.Item("LOTE") = ""
             ' Reset so the next accept appends instead of overwriting.
-            Linea_9 = 0
+            Linea_9 = -1
             EstadoDetalle9 = 0
         Else
             dtEnvase.Rows.Add(dtEnvase.NewRow)
