@@ -419,9 +419,9 @@ Partial Public Class VentasMayoristas
             dtEnvase.Rows(Linea_9).Item("ControlarPeso") = funcion.Validar_Tabla("CONTROLARPESO", "ENVASE", "CODENVASE", TextBox19.Tag, EmpCodigo)
             dtEnvase.Rows(Linea_9).Item("ControlarStock") = funcion.Validar_Tabla("CONTROLARSTOCK", "ENVASE", "CODENVASE", TextBox19.Tag, EmpCodigo)
             dtEnvase.Rows(Linea_9).Item("LOTE") = TextBox20.Text
-            ' Assigning Nothing to these Integers sets them to 0, which ends edit mode, so the
-            ' next call appends a row.
-            Linea_9 = Nothing
+            ' Assigning Nothing to EstadoDetalle9 sets it to 0, which ends edit mode, so the
+            ' next call appends a row; Linea_9 = -1 leaves no container row selected.
+            Linea_9 = -1
             EstadoDetalle9 = Nothing
         Else
             ' The row is added first and then filled through the last index.
