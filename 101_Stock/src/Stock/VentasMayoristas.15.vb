@@ -267,6 +267,7 @@ Partial Public Class VentasMayoristas
         TextBox19.Tag = dtEnvase.DefaultView(Linea_9).Item("CodEnvase")
         TextBox19.Text = funcion.Descripcion_Tabla("NUMENVASE", "ENVASE", "CODENVASE", dtEnvase.DefaultView(Linea_9).Item("CodEnvase"), EmpCodigo)
         Label39.Text = dtEnvase.DefaultView(Linea_9).Item("Envase")
+        TextBox20.Text = dtEnvase.DefaultView(Linea_9).Item("LOTE")
         TxtMoneda28.TextoSQL(CDec(dtEnvase.DefaultView(Linea_9).Item("Cantidad")))
         TxtMoneda26.TextoSQL(CDec(dtEnvase.DefaultView(Linea_9).Item("Peso")))
         TxtMoneda30.TextoSQL(CDec(dtEnvase.DefaultView(Linea_9).Item("SubTotal")))
