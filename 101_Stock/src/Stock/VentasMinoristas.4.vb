@@ -130,9 +130,12 @@ Partial Public Class VentasMinoristas
             'se actualiza los valores al abandonar el control para realizar los calculos necesarios 
             TxtMoneda1.TextoSQL(TxtMoneda1.Text)
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
+            TextBox15.DataBindings.Clear()
+            TextBox16.DataBindings.Clear()
             TextBox15.DataBindings.Add(New Binding("Tag", dscotizacion, "Table.MONEDA1")) 'campo Tag
             TextBox16.DataBindings.Add(New Binding("Tag", dscotizacion, "Table.MONEDA2")) 'campo Tag
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             If TxtMoneda1.Text.Length = 0 Or TxtMoneda2.Text.Length = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & Fecha1.FechaCadena & " , por favor ingrese una", Me.WinPopup1)
