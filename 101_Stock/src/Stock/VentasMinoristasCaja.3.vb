@@ -166,6 +166,8 @@ Partial Public Class VentasMinoristasCaja
             TxtMoneda2.DataBindings.Clear()
             TxtMoneda1.TextoSQL(TxtMoneda1.Text)
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
+            TextBox15.DataBindings.Clear()
+            TextBox16.DataBindings.Clear()
             TextBox15.DataBindings.Add(New Binding("Tag", ds, "Table.MONEDA1"))
             TextBox16.DataBindings.Add(New Binding("Tag", ds, "Table.MONEDA2"))
         Catch
