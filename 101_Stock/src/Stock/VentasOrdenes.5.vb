@@ -88,6 +88,8 @@ Partial Public Class VentasOrdenes
             Me.TxtMoneda2.DataBindings.Clear()
             Me.TxtMoneda1.TextoSQL(Me.TxtMoneda1.Text)
             Me.TxtMoneda2.TextoSQL(Me.TxtMoneda2.Text)
+            Me.TextBox15.DataBindings.Clear()
+            Me.TextBox16.DataBindings.Clear()
             Me.TextBox15.DataBindings.Add(New System.Windows.Forms.Binding("Tag", ds, "Table.MONEDA1"))
             Me.TextBox16.DataBindings.Add(New System.Windows.Forms.Binding("Tag", ds, "Table.MONEDA2"))
         Catch
