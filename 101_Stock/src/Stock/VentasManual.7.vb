@@ -478,7 +478,7 @@ Partial Public Class VentasManual
 
     Private Sub TextBox4_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
         Dim k As Short = Asc(e.KeyChar)
-        If Not (k = Keys.Back) And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        If Not (k = Keys.Back) And TextBox5.Focused And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
             TextBox5.AppendText("/")
         End If
         If (k = Keys.Enter) Then
