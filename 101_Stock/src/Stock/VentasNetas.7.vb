@@ -410,7 +410,7 @@ Partial Public Class VentasNetas
 
     Private Sub TextBox4_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
         Dim keyascii As Short = CShort(Asc(e.KeyChar))
-        If keyascii <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        If keyascii <> 8 And TextBox5.Focused And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
             TextBox5.AppendText("/")
         End If
 
