@@ -558,7 +558,7 @@ Partial Public Class VentasPDVnuevo
     Private Sub TextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
         Dim nAscii As Short = Asc(e.KeyChar)
 
-        If nAscii <> Windows.Forms.Keys.Back Then If (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
+        If nAscii <> Windows.Forms.Keys.Back And TextBox5.Focused Then If (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
         If nAscii = System.Windows.Forms.Keys.Enter Then
             ' With no linked order (lblPedido.Tag of 0), Enter moves on to TextBox5. Otherwise it
             ' goes straight to the save button.
