@@ -531,7 +531,7 @@ Partial Public Class VentasSucursal
 
     Private Sub TextBox4_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
-        If Not KeyAscii = 8 Then
+        If Not KeyAscii = 8 And TextBox5.Focused Then
             If TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5 Then
                 TextBox5.AppendText("/")
             End If
