@@ -458,7 +458,7 @@ Partial Public Class VentasTigre
 
         Dim intkey As Short
         intkey = Asc(e.KeyChar)
-        If intkey <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        If intkey <> 8 And TextBox5.Focused And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
             TextBox5.AppendText("/")
         End If
 
