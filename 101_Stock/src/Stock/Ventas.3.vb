@@ -126,6 +126,8 @@ Namespace Stock
 
             rp.PrintOptions.PrinterName = nomImpresora
             rp.PrintToPrinter(1, False, 0, 0)
+            rp.Close()
+            rp.Dispose()
 
 
 
