@@ -348,6 +348,8 @@ Partial Public Class Ventas
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
+        objeRpt.Close()
+        objeRpt.Dispose()
 
         Mensaje("Imprimiendo Nota de Remisión...")
 
@@ -378,6 +380,8 @@ Partial Public Class Ventas
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
+        objeRpt.Close()
+        objeRpt.Dispose()
 
         Mensaje("Imprimiendo Factura...")
 
