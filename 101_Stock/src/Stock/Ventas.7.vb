@@ -303,6 +303,8 @@ Partial Public Class Ventas
         reporte.PrintOptions.PrinterName = printerName
         ' This prints one copy, not collated. Pages 0 to 0 means every page.
         reporte.PrintToPrinter(1, False, 0, 0)
+        reporte.Close()
+        reporte.Dispose()
 
     End Sub
     Private Sub PrintReport2(ByVal printerName As String)
