@@ -169,6 +169,8 @@ Partial Public Class VentasActivoFijoFE
         mCrystalReport.PrintOptions.PrinterName = nomImpresora
         ' One copy, uncollated; start and end page 0 print all pages.
         mCrystalReport.PrintToPrinter(1, False, 0, 0)
+        mCrystalReport.Close()
+        mCrystalReport.Dispose()
 
     End Sub
 
