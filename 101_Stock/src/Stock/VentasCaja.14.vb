@@ -541,6 +541,8 @@ Partial Public Class VentasCaja
         objrep.PrintOptions.PrinterName = nomImpresora
         ' One copy, not collated. Page range 0 to 0 prints all pages.
         objrep.PrintToPrinter(1, False, 0, 0)
+        objrep.Close()
+        objrep.Dispose()
     End Sub
 
 End Class
