@@ -270,6 +270,8 @@ Partial Public Class VentasCobro
 
         ' A start and end page of 0 print every page of the report.
         Reporte1.PrintToPrinter(0, False, 0, 0)
+        Reporte1.Close()
+        Reporte1.Dispose()
 
     End Sub
 
