@@ -226,6 +226,8 @@ Partial Public Class VentasComision
 
         rptDoc.PrintOptions.PrinterName = nomImpresora
         rptDoc.PrintToPrinter(1, False, 0, 0)
+        rptDoc.Close()
+        rptDoc.Dispose()
     End Sub
     Private Sub cmdBuscar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         BuscarXNumero()
