@@ -117,6 +117,8 @@ Partial Public Class VentasCuotas
         Reporte.PrintOptions.PrinterName = nomImpresora
         ' This prints one uncollated copy; 0, 0 as start and end page prints every page.
         Reporte.PrintToPrinter(1, False, 0, 0)
+        Reporte.Close()
+        Reporte.Dispose()
 
     End Sub
 
