@@ -308,6 +308,8 @@ Partial Public Class VentasCuotas
         informe.PrintOptions.PrinterName = nomImpresora
         ' One copy, not collated. Start and end page 0 print every page.
         informe.PrintToPrinter(1, False, 0, 0)
+        informe.Close()
+        informe.Dispose()
 
     End Sub
 
