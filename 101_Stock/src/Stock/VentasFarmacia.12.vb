@@ -171,6 +171,8 @@ Partial Public Class VentasFarmacia
         nombre.PrintOptions.PrinterName = nomImpresora
         ' One copy, not collated; start and end page 0 print all pages.
         nombre.PrintToPrinter(1, False, 0, 0)
+        nombre.Close()
+        nombre.Dispose()
     End Sub
 
 
