@@ -478,6 +478,8 @@ Partial Public Class VentasFarmacia
         MiRepo.PrintOptions.PrinterName = nomImpresora
         ' One copy, not collated, with start and end page 0 meaning every page.
         MiRepo.PrintToPrinter(1, False, 0, 0)
+        MiRepo.Close()
+        MiRepo.Dispose()
     End Sub
 
     Private Sub MakeTableRemision()
