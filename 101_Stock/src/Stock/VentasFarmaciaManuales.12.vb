@@ -273,6 +273,8 @@ Partial Public Class VentasFarmaciaManuales
         RPDoc.PrintOptions.PrinterName = nomImpresora
         ' One copy, not collated; start and end page 0 print the whole report.
         RPDoc.PrintToPrinter(1, False, 0, 0)
+        RPDoc.Close()
+        RPDoc.Dispose()
     End Sub
 
     Public Sub buscar()
