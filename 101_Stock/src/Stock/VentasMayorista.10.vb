@@ -225,6 +225,8 @@ Partial Public Class VentasMayorista
 
         ' One copy, not collated. Pages 0 to 0 means all pages.
         Report2.PrintToPrinter(1, False, 0, 0)
+        Report2.Close()
+        Report2.Dispose()
     End Sub
 
     Public Sub SugerirPrecioLista(ByVal codigo As Long, ByVal CODIGO_LISTA As Long)
