@@ -194,6 +194,8 @@ Partial Public Class VentasNetas
 
         rptdocument.PrintOptions.PrinterName = nomImpresora
         rptdocument.PrintToPrinter(1, False, 0, 0)
+        rptdocument.Close()
+        rptdocument.Dispose()
     End Sub
 
 
