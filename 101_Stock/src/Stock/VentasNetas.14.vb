@@ -511,6 +511,8 @@ Partial Public Class VentasNetas
         impRemision.PrintOptions.PrinterName = nomImpresora
         ' This prints one copy, uncollated, with 0 and 0 selecting all pages.
         impRemision.PrintToPrinter(1, False, 0, 0)
+        impRemision.Close()
+        impRemision.Dispose()
     End Sub
     Private Sub MakeTableRemision()
 
