@@ -194,6 +194,8 @@ Partial Public Class VentasNetas
                 Case 3 : rd.PrintOptions.PrinterName = nomImpresora2
             End Select
             rd.PrintToPrinter(1, False, 0, 0)
+            rd.Close()
+            rd.Dispose()
             i = i + 1
         Loop Until i > 3
         ' The sale is marked as printed only after all three copies were sent. If a print call
