@@ -284,6 +284,8 @@ Partial Public Class VentasPDVnuevo
         rpt.PrintOptions.PrinterName = nomImpresora
         ' A start and end page of 0 prints every page.
         rpt.PrintToPrinter(0, False, 0, 0)
+        rpt.Close()
+        rpt.Dispose()
 
     End Sub
 
