@@ -54,6 +54,8 @@ Partial Public Class VentasPDVnuevo
         Infrem.PrintOptions.PrinterName = nomImpresora
         ' One copy, not collated; start and end page 0 print all pages.
         Infrem.PrintToPrinter(1, False, 0, 0)
+        Infrem.Close()
+        Infrem.Dispose()
     End Sub
 
     ''' <summary>
