@@ -397,6 +397,8 @@ WHERE R.CODVENTA = " & _codVenta
         ReportFacturaTicketCopias.PrintOptions.PrinterName = nomImpresora
         ' Prints one uncollated copy; start and end page 0 mean every page is printed.
         ReportFacturaTicketCopias.PrintToPrinter(1, False, 0, 0)
+        ReportFacturaTicketCopias.Close()
+        ReportFacturaTicketCopias.Dispose()
     End Sub
 
     Public Sub Impfactura(nomImpresora As String)
@@ -451,6 +453,8 @@ WHERE R.CODVENTA = " & _codVenta
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
+        cr.Close()
+        cr.Dispose()
         Mensaje("Imprimiendo Factura...")
 
     End Sub
@@ -488,6 +492,8 @@ WHERE R.CODVENTA = " & _codVenta
             cr.PrintOptions.PrinterName = _nomImpresora
             cr.PrintToPrinter(1, False, 0, 0)
         End If
+        cr.Close()
+        cr.Dispose()
     End Sub
     Private Sub cmdBuscar_Click(sender As Object, e As EventArgs) Handles cmdBuscar.Click
         BuscarXNumero()
