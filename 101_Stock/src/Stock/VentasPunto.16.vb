@@ -532,6 +532,8 @@ Partial Public Class VentasPunto
         Catch ex As Exception
             MessageBox.Show("Error al imprimir la nota de cambio (ImprimirTicketCambio): " + vbCrLf + ex.Message)
         End Try
+        rep.Close()
+        rep.Dispose()
 
         ' This message is shown even when printing failed and the error box was displayed.
         Mensaje("Imprimiendo Ticket de Cambio...")
