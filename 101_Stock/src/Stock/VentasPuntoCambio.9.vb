@@ -745,6 +745,8 @@ Partial Public Class VentasPuntoCambio
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
+        rtp.Close()
+        rtp.Dispose()
         Mensaje("Imprimiendo Factura...")
     End Sub
 
