@@ -118,6 +118,8 @@ Partial Public Class VentasPuntoCopia
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
+        myReport.Close()
+        myReport.Dispose()
         Mensaje("Imprimiendo Factura...")
     End Sub
     Public Sub ImprimirComprobante2(ByVal codVenta As Long, ByVal nomImpresora As String)
@@ -158,6 +160,8 @@ Partial Public Class VentasPuntoCopia
         MiReporte.PrintOptions.PrinterName = nomImpresora
         ' Nothing here catches print errors, so they reach the caller.
         MiReporte.PrintToPrinter(1, False, 0, 0)
+        MiReporte.Close()
+        MiReporte.Dispose()
     End Sub
     Private Sub cmdBuscar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBuscar.Click
         BuscarXNumero()
