@@ -747,6 +747,8 @@ Partial Public Class VentasPuntoCopia
         Catch ex As Exception
             MessageBox.Show("Error al imprimir la nota de cambio (ImprimirTicketCambio): " & vbNewLine & ex.Message)
         End Try
+        cr8_0.Close()
+        cr8_0.Dispose()
 
         ' Shown even when the print above failed and its error box was already displayed.
         Mensaje("Imprimiendo Ticket de Cambio...")
