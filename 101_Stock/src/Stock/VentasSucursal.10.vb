@@ -412,6 +412,8 @@ Partial Public Class VentasSucursal
         print.PrintOptions.PrinterName = nomImpresora
         ' Prints one copy, uncollated; start and end page 0 print all pages.
         print.PrintToPrinter(1, False, 0, 0)
+        print.Close()
+        print.Dispose()
 
     End Sub
     Private Sub cmdBuscar_Click(sender As System.Object, e As System.EventArgs) Handles cmdBuscar.Click
