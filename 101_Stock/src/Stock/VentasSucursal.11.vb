@@ -611,6 +611,8 @@ Partial Public Class VentasSucursal
         reporte.PrintOptions.PrinterName = nomImpresora
         ' One copy, uncollated; start and end page 0 print all pages.
         reporte.PrintToPrinter(1, False, 0, 0)
+        reporte.Close()
+        reporte.Dispose()
     End Sub
 
     Private Sub MakeTableRemision()
