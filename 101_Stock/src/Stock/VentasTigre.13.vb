@@ -435,6 +435,8 @@ Partial Public Class VentasTigre
         rptdoc.PrintOptions.PrinterName = nomImpresora
         ' One copy, not collated. Pages 0 to 0 prints every page.
         rptdoc.PrintToPrinter(1, False, 0, 0)
+        rptdoc.Close()
+        rptdoc.Dispose()
     End Sub
 
     Private Sub TxtMoneda17_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMoneda17.Validated
