@@ -108,6 +108,8 @@ Partial Public Class VentasTigre
         impRe.PrintOptions.PrinterName = nomImpresora
         ' Prints one copy, not collated; start and end page 0 print every page.
         impRe.PrintToPrinter(1, False, 0, 0)
+        impRe.Close()
+        impRe.Dispose()
 
     End Sub
 
