@@ -43,6 +43,8 @@ Partial Public Class VentasTigre
                     rptdoc.PrintOptions.PrinterName = nomImpresora2
             End Select
             rptdoc.PrintToPrinter(1, False, 0, 0)
+            rptdoc.Close()
+            rptdoc.Dispose()
             xx += 1
         Loop Until xx > 3
         ' The sale is marked printed only after all three copies have been sent.
