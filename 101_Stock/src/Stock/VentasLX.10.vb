@@ -219,11 +219,12 @@ Partial Public Class VentasLX
                     CType(Me.TxtMoneda20, TextBox).Text = "1"
                 End If
                 ' TextBox19.Tag is bound to PRODUCTOACTIVO, and 0 marks the product inactive. The
-                ' code is cleared but the rest of the method still runs.
+                ' code is cleared and the line stops there.
                 If TextBox19.Tag = 0 Then
                     Mensaje("Este producto ya está INACTIVO...")
                     TextBox9.Text = ""
                     TextBox9.Focus()
+                    Exit Sub
                 End If
                 DecimalCotizacionProducto()
                 TxtMoneda18.TextoSQL(CType(Me.TxtMoneda18, TextBox).Text)
