@@ -129,6 +129,7 @@ Partial Public Class Debitos2
                         Mensaje("Este producto ya está INACTIVO...")
                         TextBox9.Text = ""
                         TextBox9.Focus()
+                        Exit Sub
                     End If
 
                     DecimalCotizacionProducto()
