@@ -370,6 +370,7 @@ Partial Public Class Debitos
                         Mensaje("Este producto ya está INACTIVO...")
                         TextBox9.Text = ""
                         TextBox9.Focus()
+                        Exit Sub
                     End If
 
                     DecimalCotizacionProducto()
