@@ -106,6 +106,7 @@ Partial Public Class DebitosMod
                         Mensaje("Este producto ya está INACTIVO...")
                         TextBox9.Text = ""
                         TextBox9.Focus()
+                        Exit Sub
                     End If
                     DecimalCotizacionProducto()
                     TxtMoneda18.TextoSQL(TxtMoneda18.Text)
