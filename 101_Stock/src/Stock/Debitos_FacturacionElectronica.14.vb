@@ -108,6 +108,7 @@ Partial Public Class Debitos_FacturacionElectronica
                     Mensaje("Este producto ya está INACTIVO...")
                     TextBox9.Text = ""
                     TextBox9.Focus()
+                    Exit Sub
                 End If
 
                 DecimalCotizacionProducto()
