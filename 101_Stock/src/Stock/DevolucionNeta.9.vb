@@ -222,11 +222,12 @@ Partial Public Class DevolucionNeta
                 TxtMoneda14.DataBindings.Add(New Binding("Text", valores, "Table.COSTOPROMEDIO"))
 
                 TextBox19.DataBindings.Add(New Binding("tag", valores, "Table.PRODUCTOACTIVO"))
-                ' An inactive product clears the code, but the rest of this handler still runs.
+                ' An inactive product clears the code and stops the handler.
                 If TextBox19.Tag = 0 Then
                     Mensaje("Este producto ya está INACTIVO...")
                     TextBox9.Text = ""
                     TextBox9.Focus()
+                    Exit Sub
                 End If
                 DecimalCotizacionProducto()
 
