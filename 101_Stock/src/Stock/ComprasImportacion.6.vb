@@ -283,6 +283,7 @@ Partial Public Class ComprasImportacion
                     Mensaje("Este producto ya está INACTIVO...")
                     TextBox9.Text = ""
                     TextBox9.Focus()
+                    Exit Sub
                 End If
 
                 codmoneda = TextBox6.Tag
