@@ -224,6 +224,7 @@ Partial Public Class CompraCOPIA
                     Mensaje("Este producto ya está INACTIVO...", WinPopup1)
                     TextBox9.Text = ""
                     TextBox9.Focus()
+                    Exit Sub
                 End If
 
                 codmoneda = CLng(Me.TextBox6.Tag)
