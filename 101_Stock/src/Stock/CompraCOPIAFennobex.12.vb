@@ -223,6 +223,7 @@ Partial Public Class CompraCOPIAFennobex
                     Mensaje("Este producto ya está INACTIVO...", WinPopup1)
                     TextBox9.Text = ""
                     TextBox9.Focus()
+                    Exit Sub
                 End If
                 codmoneda = TextBox6.Tag
 
