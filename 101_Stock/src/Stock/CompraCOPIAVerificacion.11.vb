@@ -198,6 +198,7 @@ Partial Public Class CompraCOPIAVerificacion
                     Principal.Mensaje("Este producto ya está INACTIVO...", WinPopup1)
                     Me.TextBox9.Text = ""
                     Me.TextBox9.Focus()
+                    Exit Sub
                 End If
                 codmoneda = Me.TextBox6.Tag
                 If Me.TextBox10.Tag <> Me.TextBox6.Tag Then
