@@ -353,6 +353,7 @@ namespace Stock
                         Principal.Mensaje("Este producto ya está INACTIVO...", ref WinPopup1);
                         TextBox9.Text = "";
                         TextBox9.Focus();
+                        return;
                     }
 
                     codmoneda = Conversions.ToLong(TextBox6.Tag);
