@@ -47,6 +47,7 @@ Partial Public Class Debitos
                             ' Setting e to 5 makes the increment below push it to 6, so the Do
                             ' loop ends once this For pass is over.
                             e = 5
+                            Exit For
                         End If
 
                     Case 2
@@ -57,6 +58,7 @@ Partial Public Class Debitos
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             mPrecioSugerido = CDec(txtPrecio.Text)
                             e = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i).Item("CODLISTA") = codigolista And detPrecio.Rows(i).Item("codmoneda") = TextBox15.Tag Then
@@ -68,6 +70,7 @@ Partial Public Class Debitos
                             txtPrecio.Text = sentFuncion.Ajuste((mPrecioOriginal * CotizacionLocal) / MonedaItemCotizacion, canDecimales)
                             mPrecioSugerido = CDec(txtPrecio.Text)
                             e = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i).Item("CODLISTA") = codigolista And detPrecio.Rows(i).Item("codmoneda") = TextBox16.Tag Then
@@ -76,6 +79,7 @@ Partial Public Class Debitos
                             txtPrecio.Text = sentFuncion.Ajuste((mPrecioOriginal * CotizacionLocal) / MonedaItemCotizacion, canDecimales)
                             mPrecioSugerido = CDec(txtPrecio.Text)
                             e = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(i).Item("CODLISTA") = codigolista Then
