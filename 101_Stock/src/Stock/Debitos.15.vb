@@ -255,12 +255,14 @@ Partial Public Class Debitos
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             precioEncontrado = CDec(txtPrecio.Text)
                             j = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i).Item("CODLISTA") = CODIGO_LISTA And detPrecio.Rows(i).Item("codmoneda") = TextBox6.Tag Then
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             precioEncontrado = CDec(txtPrecio.Text)
                             j = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i).Item("CODLISTA") = CODIGO_LISTA And detPrecio.Rows(i).Item("codmoneda") = TextBox15.Tag Then
@@ -272,6 +274,7 @@ Partial Public Class Debitos
                             txtPrecio.Text = ajuste((precio * cotCompra) / cotizMoneda, canDecimales)
                             precioEncontrado = CDec(txtPrecio.Text)
                             j = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i).Item("CODLISTA") = CODIGO_LISTA And detPrecio.Rows(i).Item("codmoneda") = TextBox16.Tag Then
@@ -280,6 +283,7 @@ Partial Public Class Debitos
                             txtPrecio.Text = ajuste((precio * cotCompra) / cotizMoneda, canDecimales)
                             precioEncontrado = CDec(txtPrecio.Text)
                             j = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(i).Item("CODLISTA") = CODIGO_LISTA Then
