@@ -40,17 +40,17 @@ Partial Public Class Debitos2
                             ' conversion.
                             txtPrecio.Text = detPrecio.Rows(i)("precioventa")
                             precioMayorPrioridad = txtPrecio.Text
-                            ' Setting dpre to 5 ends the outer loop once this row scan finishes.
-                            ' The remaining rows of this scan are still tested, but under Case 5,
-                            ' so a later row of the same list can overwrite the price with a
-                            ' converted one.
+                            ' Setting dpre to 5 and leaving the row scan ends the outer loop
+                            ' with this price.
                             dpre = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i)("CODLISTA") = precio_lista_pred And detPrecio.Rows(i)("codmoneda") = TextBox6.Tag Then
                             txtPrecio.Text = detPrecio.Rows(i)("precioventa")
                             precioMayorPrioridad = txtPrecio.Text
                             dpre = 5
+                            Exit For
                         End If
                     Case 3
                         ' la moneda del parametro de venta es la miscelanea
@@ -62,6 +62,7 @@ Partial Public Class Debitos2
                             txtPrecio.Text = sentFuncion.Ajuste((cotizMoneda * cotizacion2) / precio2, canDecimales)
                             precioMayorPrioridad = txtPrecio.Text
                             dpre = 5
+                            Exit For
                         End If
                     Case 4
                         ' Miscelanea en comprobantes
@@ -72,6 +73,7 @@ Partial Public Class Debitos2
                             txtPrecio.Text = sentFuncion.Ajuste((cotizMoneda * cotizacion2) / precio2, canDecimales)
                             precioMayorPrioridad = txtPrecio.Text
                             dpre = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(i)("CODLISTA") = precio_lista_pred Then
