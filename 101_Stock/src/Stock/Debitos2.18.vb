@@ -231,16 +231,17 @@ Partial Public Class Debitos2
                         If detPrecio.Rows(posicion)("codlista") = CodListaPrecio And detPrecio.Rows(posicion)("codmoneda") = TextBox6.Tag And detPrecio.Rows(posicion)("codprioridad") = TextBox14.Tag Then
                             txtPrecio.Text = detPrecio.Rows(posicion)("precioventa")
                             PrecioLista = txtPrecio.Text
-                            ' Setting prioridad to 5 ends the outer loop after this pass. The
-                            ' inner loop still visits the remaining rows, so a later row matching
-                            ' the same rule replaces PrecioLista.
+                            ' Setting prioridad to 5 and leaving the rows ends the outer loop
+                            ' with this PrecioLista.
                             prioridad = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(posicion)("CODLISTA") = CodListaPrecio And detPrecio.Rows(posicion)("codmoneda") = TextBox6.Tag Then
                             txtPrecio.Text = detPrecio.Rows(posicion)("precioventa")
                             PrecioLista = txtPrecio.Text
                             prioridad = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(posicion)("CODLISTA") = CodListaPrecio And detPrecio.Rows(posicion)("codmoneda") = TextBox15.Tag Then
@@ -254,6 +255,7 @@ Partial Public Class Debitos2
                             txtPrecio.Text = sentFuncion.Ajuste((precioBase * Cotiza2Lista / Cotiza1Lista), canDecimales)
                             PrecioLista = txtPrecio.Text
                             prioridad = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(posicion)("CODLISTA") = CodListaPrecio And detPrecio.Rows(posicion)("codmoneda") = TextBox16.Tag Then
@@ -262,6 +264,7 @@ Partial Public Class Debitos2
                             txtPrecio.Text = sentFuncion.Ajuste((precioBase * Cotiza2Lista / Cotiza1Lista), canDecimales)
                             PrecioLista = txtPrecio.Text
                             prioridad = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(posicion)("CODLISTA") = CodListaPrecio Then
