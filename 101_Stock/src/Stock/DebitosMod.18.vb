@@ -67,6 +67,7 @@ Partial Public Class DebitosMod
                             txtPrecio.Text = detPrecio.Rows(i)("precioventa")
                             Precio_actual = CDec(txtPrecio.Text)
                             PrioridadBusqueda = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i)("CODLISTA") = codlista And detPrecio.Rows(i)("codmoneda") = TextBox6.Tag Then
@@ -74,6 +75,7 @@ Partial Public Class DebitosMod
                             txtPrecio.Text = detPrecio.Rows(i)("precioventa")
                             Precio_actual = CDec(txtPrecio.Text)
                             PrioridadBusqueda = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i)("CODLISTA") = codlista And detPrecio.Rows(i)("codmoneda") = TextBox15.Tag Then
@@ -86,6 +88,7 @@ Partial Public Class DebitosMod
                             txtPrecio.Text = sentFuncion.Ajuste((PrecioVentaActual * cotizacionMoneda) / cotizacionUSerie, canDecimales)
                             Precio_actual = CDec(txtPrecio.Text)
                             PrioridadBusqueda = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i)("CODLISTA") = codlista And detPrecio.Rows(i)("codmoneda") = TextBox16.Tag Then
@@ -95,6 +98,7 @@ Partial Public Class DebitosMod
                             txtPrecio.Text = sentFuncion.Ajuste((PrecioVentaActual * cotizacionMoneda) / cotizacionUSerie, canDecimales)
                             Precio_actual = CDec(txtPrecio.Text)
                             PrioridadBusqueda = 5
+                            Exit For
                         End If
                     Case 5
                         ' Last resort: any row of the list is taken in whatever currency it has,
