@@ -222,8 +222,8 @@ Partial Public Class DebitosMod
         R = 1
         ' Each pass R = 1 to 5 relaxes the match: list, currency and priority; then list and
         ' currency; then list with the TextBox15 currency; then list with the TextBox16 currency;
-        ' then list only. A match sets R to 5, so any later rows in that pass are tested under
-        ' rule 5, and the step below ends the loop. With no match the price stays 0.
+        ' then list only. A match sets R to 5 and, in rules 1 to 4, leaves the rows, so the step
+        ' below ends the loop with that price. With no match the price stays 0.
         Do
             For I = 0 To detPrecio.Rows.Count - 1
                 CODIGOMONEDA = detPrecio.Rows(I)("codmoneda")
@@ -239,12 +239,14 @@ Partial Public Class DebitosMod
                             txtPrecio.Text = detPrecio.Rows(I)("precioventa")
                             PRECIO_ACTUAL = txtPrecio.Text
                             R = 5
+                            Exit For
                         End If
                     Case 2 'CODIGO DE LISTA Y CODIGO DE MONEDA
                         If detPrecio.Rows(I)("CODLISTA") = LISTA_PRECIO And detPrecio.Rows(I)("codmoneda") = TextBox6.Tag Then
                             txtPrecio.Text = detPrecio.Rows(I)("precioventa")
                             PRECIO_ACTUAL = txtPrecio.Text
                             R = 5
+                            Exit For
                         End If
                     Case 3 'CODIGO DE LISTA, COD MONEDA REF, COTI REF
                         If detPrecio.Rows(I)("CODLISTA") = LISTA_PRECIO And detPrecio.Rows(I)("codmoneda") = TextBox15.Tag Then
@@ -256,6 +258,7 @@ Partial Public Class DebitosMod
                             txtPrecio.Text = sentFuncion.Ajuste(((PRECIO_LISTA * COTIZACION_REFERENCIA) / PRECIO_REFERENCIA), canDecimales)
                             PRECIO_ACTUAL = txtPrecio.Text
                             R = 5
+                            Exit For
                         End If
                     Case 4 'CODIGO DE LISTA, MONEDA REF.
                         If detPrecio.Rows(I)("CODLISTA") = LISTA_PRECIO And detPrecio.Rows(I)("codmoneda") = TextBox16.Tag Then
@@ -264,6 +267,7 @@ Partial Public Class DebitosMod
                             txtPrecio.Text = sentFuncion.Ajuste(((PRECIO_LISTA * COTIZACION_REFERENCIA) / PRECIO_REFERENCIA), canDecimales)
                             PRECIO_ACTUAL = txtPrecio.Text
                             R = 5
+                            Exit For
                         End If
                     Case 5 'SOLO CODIGO DE LISTA
                         If detPrecio.Rows(I)("CODLISTA") = LISTA_PRECIO Then
