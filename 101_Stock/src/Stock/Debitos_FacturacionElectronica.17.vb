@@ -134,6 +134,7 @@ Partial Public Class Debitos_FacturacionElectronica
                             txtPrecio.Text = detPrecio.Rows(i)("precioventa")
                             precioVentaListado = txtPrecio.Text
                             indice = 5
+                            Exit For
                         End If
                     Case 2
 
@@ -141,6 +142,7 @@ Partial Public Class Debitos_FacturacionElectronica
                             txtPrecio.Text = detPrecio.Rows(i)("precioventa")
                             precioVentaListado = txtPrecio.Text
                             indice = 5
+                            Exit For
                         End If
 
                     Case 3
@@ -151,6 +153,7 @@ Partial Public Class Debitos_FacturacionElectronica
                             txtPrecio.Text = Ajuste(monto * cotguaranial / cotmoneda, canDecimales)
                             precioVentaListado = txtPrecio.Text
                             indice = 5
+                            Exit For
                         End If
 
                     Case 4
@@ -160,6 +163,7 @@ Partial Public Class Debitos_FacturacionElectronica
                             txtPrecio.Text = Ajuste(monto * cotguaranial / cotmoneda, canDecimales)
                             precioVentaListado = txtPrecio.Text
                             indice = 5
+                            Exit For
                         End If
 
                     Case 5
