@@ -53,6 +53,7 @@ Partial Public Class Debitos_FacturacionElectronica
                             ' Setting i to 5 makes the increment below end the Do loop once this
                             ' pass over the rows is done.
                             i = 5
+                            Exit For
                         End If
 
                     Case 2
@@ -60,6 +61,7 @@ Partial Public Class Debitos_FacturacionElectronica
                             txtPrecio.Text = detPrecio.Rows(ifila).Item("precioventa")
                             precioventalista = CDec(txtPrecio.Text)
                             i = 5
+                            Exit For
                         End If
 
                     Case 3
@@ -72,6 +74,7 @@ Partial Public Class Debitos_FacturacionElectronica
                             txtPrecio.Text = sentFuncion.Ajuste(((precio * precioorigencotiz) / preciocotiz), canDecimales)
                             precioventalista = CDec(txtPrecio.Text)
                             i = 5
+                            Exit For
                         End If
 
                     Case 4
@@ -81,6 +84,7 @@ Partial Public Class Debitos_FacturacionElectronica
                             txtPrecio.Text = sentFuncion.Ajuste(((precio * precioorigencotiz) / preciocotiz), canDecimales)
                             precioventalista = CDec(txtPrecio.Text)
                             i = 5
+                            Exit For
                         End If
 
                     Case 5
