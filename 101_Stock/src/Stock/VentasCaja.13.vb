@@ -25,8 +25,8 @@ Partial Public Class VentasCaja
         ' Five passes, from most to least specific: list, currency and priority; then list and
         ' currency; then list and the TextBox15 currency, converted; then list and the TextBox16
         ' currency, converted; then any row of the list, converted. Setting indice to 5 makes the
-        ' loop's increment end it. The inner For still runs to the last row, so the last matching
-        ' row of the first pass with any match wins. If nothing matches, the price is 0.
+        ' loop's increment end it, and Exit For leaves the rows, so in passes 1 to 4 the first
+        ' matching row wins. If nothing matches, the price is 0.
         Do While indice <= 5
             For i = 0 To Me.detPrecio.Rows.Count - 1
                 ' DecimalPrecio and CotizacionMonedaPrecio run for every row with that row's
@@ -45,12 +45,14 @@ Partial Public Class VentasCaja
                             txtPrecio.Text = Me.detPrecio.Rows(i)("precioventa")
                             precio = txtPrecio.Text
                             indice = 5
+                            Exit For
                         End If
                     Case 2
                         If (Me.detPrecio.Rows(i)("CODLISTA") = varcodlista) And (Me.detPrecio.Rows(i)("codmoneda") = TextBox6.Tag) Then
                             txtPrecio.Text = Me.detPrecio.Rows(i)("precioventa")
                             precio = txtPrecio.Text
                             indice = 5
+                            Exit For
                         End If
                     Case 3
                         If (Me.detPrecio.Rows(i)("CODLISTA") = varcodlista) And (Me.detPrecio.Rows(i)("codmoneda") = TextBox15.Tag) Then
@@ -63,6 +65,7 @@ Partial Public Class VentasCaja
                             txtPrecio.Text = Math.Round((PRECIOEXIS * TotalprecioV) / PRECIOFINAL, canDecimales)
                             precio = txtPrecio.Text
                             indice = 5
+                            Exit For
                         End If
                     Case 4
                         If (Me.detPrecio.Rows(i)("CODLISTA") = varcodlista) And (Me.detPrecio.Rows(i)("codmoneda") = TextBox16.Tag) Then
@@ -71,6 +74,7 @@ Partial Public Class VentasCaja
                             txtPrecio.Text = Math.Round((PRECIOEXIS * TotalprecioV) / PRECIOFINAL, canDecimales)
                             precio = txtPrecio.Text
                             indice = 5
+                            Exit For
                         End If
                     Case 5
                         If Me.detPrecio.Rows(i)("CODLISTA") = varcodlista Then
