@@ -34,12 +34,14 @@ Partial Public Class VentasNetas
                             txtPrecio.Text = detPrecio.Rows(con).Item("precioventa")
                             preciosugerido = txtPrecio.Text
                             porcentaje = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(con).Item("codtipocliente") = tipocliente And detPrecio.Rows(con).Item("codmoneda") = TextBox6.Tag Then
                             txtPrecio.Text = detPrecio.Rows(con).Item("precioventa")
                             preciosugerido = txtPrecio.Text
                             porcentaje = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(con).Item("codtipocliente") = tipocliente And detPrecio.Rows(con).Item("codmoneda") = TextBox15.Tag Then
@@ -53,6 +55,7 @@ Partial Public Class VentasNetas
                             txtPrecio.Text = sentFuncion.Ajuste(Decimal.Divide(Decimal.Multiply(monto, monto1), monto2), canDecimales)
                             preciosugerido = txtPrecio.Text
                             porcentaje = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(con).Item("codtipocliente") = tipocliente And detPrecio.Rows(con).Item("codmoneda") = TextBox16.Tag Then
@@ -61,6 +64,7 @@ Partial Public Class VentasNetas
                             txtPrecio.Text = sentFuncion.Ajuste(Decimal.Divide(Decimal.Multiply(monto, monto1), monto2), canDecimales)
                             preciosugerido = txtPrecio.Text
                             porcentaje = 5
+                            Exit For
                         End If
 
                     Case 5
