@@ -511,10 +511,10 @@ Partial Public Class VentasPDVnuevo
 
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             precio_lista = txtPrecio.Text
-                            ' Setting x to 5 makes the outer loop end after this pass. The
-                            ' remaining rows of this pass are still tested, now under Case 5, and
-                            ' a later match there replaces this price.
+                            ' Setting x to 5 and leaving the rows ends the search with this
+                            ' price.
                             x = 5
+                            Exit For
                         End If
 
                     Case 2
@@ -522,6 +522,7 @@ Partial Public Class VentasPDVnuevo
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             precio_lista = txtPrecio.Text
                             x = 5
+                            Exit For
                         End If
                     Case 3
 
@@ -535,6 +536,7 @@ Partial Public Class VentasPDVnuevo
                             txtPrecio.Text = sentFuncion.Ajuste(precio * cotizacionvalor / cotizacion, canDecimales)
                             precio_lista = txtPrecio.Text
                             x = 5
+                            Exit For
                         End If
                     Case 4
 
@@ -545,6 +547,7 @@ Partial Public Class VentasPDVnuevo
                             txtPrecio.Text = sentFuncion.Ajuste(precio * cotizacionvalor / cotizacion, canDecimales)
                             precio_lista = txtPrecio.Text
                             x = 5
+                            Exit For
                         End If
 
                     Case 5
