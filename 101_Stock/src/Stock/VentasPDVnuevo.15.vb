@@ -55,12 +55,14 @@ Partial Public Class VentasPDVnuevo
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             precioventa = txtPrecio.Text
                             orden = 5
+                            Exit For
                         End If
                     Case Is = 2
                         If (detPrecio.Rows(i).Item("CODLISTA") = PrecioCodLista And detPrecio.Rows(i).Item("codmoneda") = TextBox6.Tag) Then
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             precioventa = txtPrecio.Text
                             orden = 5
+                            Exit For
                         End If
                     Case Is = 3
                         If (detPrecio.Rows(i).Item("CODLISTA") = PrecioCodLista And detPrecio.Rows(i).Item("codmoneda") = TextBox15.Tag) Then
@@ -72,6 +74,7 @@ Partial Public Class VentasPDVnuevo
                             txtPrecio.Text = sentFuncion.Ajuste(((precioMonedaActual * m) / k), canDecimales)
                             precioventa = txtPrecio.Text
                             orden = 5
+                            Exit For
                         End If
                     Case Is = 4
                         If (detPrecio.Rows(i).Item("CODLISTA") = PrecioCodLista And detPrecio.Rows(i).Item("codmoneda") = TextBox16.Tag) Then
@@ -80,6 +83,7 @@ Partial Public Class VentasPDVnuevo
                             txtPrecio.Text = sentFuncion.Ajuste(((precioMonedaActual * m) / k), canDecimales)
                             precioventa = txtPrecio.Text
                             orden = 5
+                            Exit For
                         End If
                     Case Is = 5
                         If detPrecio.Rows(i).Item("CODLISTA") = PrecioCodLista Then
