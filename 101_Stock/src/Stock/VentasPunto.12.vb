@@ -77,6 +77,7 @@ Partial Public Class VentasPunto
                             ' Setting 5 lets the increment below push the counter to 6, so the Do
                             ' loop ends after the current pass.
                             cantprioridad = 5
+                            Exit For
 
                         End If
 
@@ -89,6 +90,7 @@ Partial Public Class VentasPunto
 
                             precio = txtPrecio.Text
                             cantprioridad = 5
+                            Exit For
 
                         End If
 
@@ -105,6 +107,7 @@ Partial Public Class VentasPunto
 
                             precio = txtPrecio.Text
                             cantprioridad = 5
+                            Exit For
 
                         End If
 
@@ -118,6 +121,7 @@ Partial Public Class VentasPunto
 
                             precio = txtPrecio.Text
                             cantprioridad = 5
+                            Exit For
 
                         End If
 
