@@ -140,6 +140,7 @@ Partial Public Class VentasPuntoCambio
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             PrecioSugerido = txtPrecio.Text
                             m = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i).Item("codtipocliente") = codTipoCliente And detPrecio.Rows(i).Item("codmoneda") = TextBox6.Tag Then
@@ -147,6 +148,7 @@ Partial Public Class VentasPuntoCambio
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             PrecioSugerido = txtPrecio.Text
                             m = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i).Item("codtipocliente") = codTipoCliente And detPrecio.Rows(i).Item("codmoneda") = TextBox15.Tag Then
@@ -158,6 +160,7 @@ Partial Public Class VentasPuntoCambio
                             txtPrecio.Text = Math.Round(PrecioVentaIva10 * Cotiz2 / Cotiz1, canDecimales)
                             PrecioSugerido = txtPrecio.Text
                             m = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i).Item("codtipocliente") = codTipoCliente And detPrecio.Rows(i).Item("codmoneda") = TextBox16.Tag Then
@@ -166,6 +169,7 @@ Partial Public Class VentasPuntoCambio
                             txtPrecio.Text = Math.Round(PrecioVentaIva10 * Cotiz2 / Cotiz1, canDecimales)
                             PrecioSugerido = txtPrecio.Text
                             m = 5
+                            Exit For
                         End If
                     Case 5
 
