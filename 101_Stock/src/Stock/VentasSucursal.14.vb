@@ -119,12 +119,14 @@ Partial Public Class VentasSucursal
                             ' Setting z to 5 makes the While end after this pass, because z is
                             ' then raised to 6.
                             z = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i).Item("CODLISTA") = _codListaPrecio And detPrecio.Rows(i).Item("codmoneda") = TextBox6.Tag Then
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             PREVENTAACTUALBRUTO = txtPrecio.Text
                             z = 5
+                            Exit For
                         End If
 
                     Case 3
@@ -137,6 +139,7 @@ Partial Public Class VentasSucursal
                             txtPrecio.Text = sentFuncion.Ajuste((pv * cant2) / cant, canDecimales)
                             PREVENTAACTUALBRUTO = txtPrecio.Text
                             z = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i).Item("CODLISTA") = _codListaPrecio And detPrecio.Rows(i).Item("codmoneda") = TextBox16.Tag Then
@@ -145,6 +148,7 @@ Partial Public Class VentasSucursal
                             txtPrecio.Text = sentFuncion.Ajuste((pv * cant2) / cant, canDecimales)
                             PREVENTAACTUALBRUTO = txtPrecio.Text
                             z = 5
+                            Exit For
                         End If
 
                     Case 5
