@@ -100,7 +100,7 @@ Partial Public Class VentasMinoristasCaja
                         Dim rucx As String
                         rucx = ruc
                         rucx = sentFuncion.Descripcion_Tabla("NUMRUC", "LISTARUC", "NUMRUC", rucx, EmpCodigo)
-                        If rucx <> "" Or rucx > "0" Then
+                        If rucx <> "" And rucx <> "0" Then
                             cliente.Tag = 5
                             cliente.TextBox1.Text = sentFuncion.Descripcion_Tabla("RTRIM(NUMRUC+'-'+CODIGO)", "LISTARUC", "NUMRUC", rucx, EmpCodigo)
                             Dim dir As String
