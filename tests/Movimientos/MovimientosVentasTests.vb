@@ -227,6 +227,40 @@ Public Class MovimientosVentasTests
     End Sub
 
     ''' <summary>
+    ''' With prices that may only go up (VENTASCONFIG.MODIFICAPRECIO 2), a price typed below the list price
+    ''' (a CPER customer's: the product's cost, 500) is put back to it, and the line's amount is 2 × 500.
+    ''' </summary>
+    <Fact>
+    Public Sub Venta_PrecioMenorAlDeLista_VuelveAlPrecioDeListaConSuImporte()
+        Valor("IF NOT EXISTS (SELECT 1 FROM CLIENTES WHERE CODCLIENTE = 16) BEGIN " &
+              "INSERT INTO TIPOCLIENTE (CODTIPOCLIENTE, CODEMPRESA, NUMTIPOCLIENTE, DESTIPOCLIENTE) VALUES (16, 1, 'CPER', 'PERSONAL') " &
+              "INSERT INTO CLIENTES (CODCLIENTE, CODEMPRESA, NUMCLIENTE, APELLIDO, NOMBRE, CODTIPOCLIENTE, CODVENDEDOR, CODCOBRADOR, DIASVENCIMIENTO, LIMCREDITO) " &
+              "VALUES (16, 1, '16', 'GOMEZ', 'ANA', 16, 15, 15, 30, 0) END")
+        Valor("UPDATE VENTASCONFIG SET MODIFICAPRECIO = 2 WHERE CODEMPRESA = 1")
+        Try
+            Using New Cultura("es-PY")
+                Sesion.Abrir()
+                Dim precio, importe As Decimal
+                Sesion.Pulsar("ShowRoomToolStripMenuItem",
+                              Sub(f) Respondiendo(f, Sub()
+                                                         Dim v = CType(f, Ventas)
+                                                         v.cmdNuevo.PerformClick()
+                                                         Escribir(v.TextBox2, "16")
+                                                         Escribir(v.TextBox3, "CRE")
+                                                         Escribir(v.TextBox9, "151")
+                                                         v.TxtMoneda3.Text = "2"
+                                                         Escribir(v.TxtMoneda4, "100")
+                                                         precio = CDec(v.TxtMoneda4.Text) : importe = CDec(v.TxtMoneda6.Text)
+                                                     End Sub, Nothing))
+                Principal.MDI.Dispose()
+                Assert.Equal({500D, 1000D}, {precio, importe})
+            End Using
+        Finally
+            Valor("UPDATE VENTASCONFIG SET MODIFICAPRECIO = 1 WHERE CODEMPRESA = 1")
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' DevolucionFE from Movimientos > Devolucion de Venta: one of the two products of a cash sale comes
     ''' back; the return is stored, its quantity goes back to the branch's stock, and the customer's
     ''' receipt (CobroCliente) that it opens keeps the credit note on account: a receipt on account (TIPCOBRO
