@@ -18,9 +18,7 @@ Partial Public Class VentasLX
     ''' </summary>
     Private Sub textfocus2_GotFocus(sender As Object, e As EventArgs) Handles textfocus2.GotFocus
         If textfocus2.Text = "linea" Then
-            Dim cuotaValida As Boolean = TxtMoneda13.Text.Length > 0 AndAlso TextBox25.Text.Length > 0
-            agregarNuevaCuota()
-            If cuotaValida Then
+            If agregarNuevaCuota() Then
                 textfocus2.Text = "agregarcuotas()"
                 textfocus2.Focus()
             Else
@@ -169,6 +167,7 @@ Partial Public Class VentasLX
                 DgCuotas.DataSource = (myDataSet2.tables("detCobranza"))
 
                 MakeTotalesCobranza()
+                Return True
             End If
         End If
     End Function
