@@ -186,6 +186,8 @@ Partial Public Class VentasMinoristasCaja
             End If
 
         Catch ex As Exception
+            vueltaregalo = 0
+            NoForzarBajaLineaParaPoderAplicarLosDescuentos = False
             MsgBox(ex.Message)
         End Try
 
