@@ -19,7 +19,7 @@ Partial Public Class VentasMinoristasCaja
                     cedulavalid = cedulavalid.Substring(0, lenguelongruc)
                     URL = sentFuncion.Descripcion_Tabla("FAC_URL2", "VENTASCONFIG", " CODEMPRESA = " & EmpCodigo & "---AVE MARIA", "", EmpCodigo)
                     RucConsulta = New JalreNix.RucConsulta(URL)
-                    rucestado = RucConsulta.ConsultarRuc(cedulavalid, EmpCodigo)
+                    rucestado = RucConsulta.EstadoRuc(cedulavalid, EmpCodigo)
                 ElseIf lenguelongruc < 0 Then
                     URL = sentFuncion.Descripcion_Tabla("FAC_URL2", "VENTASCONFIG", " CODEMPRESA = " & EmpCodigo & "---AVE MARIA", "", EmpCodigo)
                     RucConsulta = New JalreNix.RucConsulta(URL)
@@ -38,7 +38,7 @@ Partial Public Class VentasMinoristasCaja
                 'valido ruc nuevamente para ver si no sea cedularucria
 
                 lenguelongruc = rucvalid.LastIndexOf("-")
-                rucvalid = rucvalid.Substring(0, lenguelongruc)
+                If lenguelongruc > 0 Then rucvalid = rucvalid.Substring(0, lenguelongruc)
 
                 URL = sentFuncion.Descripcion_Tabla("FAC_URL2", "VENTASCONFIG", " CODEMPRESA = " & EmpCodigo & "---AVE MARIA", "", EmpCodigo)
                 RucConsulta = New JalreNix.RucConsulta(URL)
@@ -72,7 +72,7 @@ Partial Public Class VentasMinoristasCaja
                     para = New ClienteRapido
                     rucvalid = vendaux
                     lenguelongruc = rucvalid.LastIndexOf("-")
-                    rucvalid = rucvalid.Substring(0, lenguelongruc)
+                    If lenguelongruc > 0 Then rucvalid = rucvalid.Substring(0, lenguelongruc)
 
 
                     URL = sentFuncion.Descripcion_Tabla("FAC_URL2", "VENTASCONFIG", " CODEMPRESA = " & EmpCodigo & "---AVE MARIA", "", EmpCodigo)
@@ -238,6 +238,7 @@ Partial Public Class VentasMinoristasCaja
         Else
             VentasMinoristas.Close()
         End If
+        supervisor.Dispose()
     End Sub
 
     Private Sub dgDetalle_Navigate(sender As Object, ne As NavigateEventArgs) Handles dgDetalle.Navigate
