@@ -26,7 +26,7 @@ Partial Public Class VentasMinoristasCaja
                     If CInt(fila("CODPRODUCTO")) = codProducto Then
 
                         If precioMenor = 0 OrElse CDec(fila("precioventalista")) < precioMenor Then
-                            precioMenor = precioglobal
+                            precioMenor = CDec(fila("precioventalista"))
                         End If
 
                     End If
