@@ -711,7 +711,7 @@ Partial Public Class VentasMinoristasCaja
         ' 0), any other length only for weighed ones (PESABLE 1). Before that, the Tag is set
         ' again to the product code found for the barcode.
         If codigo_tecla = 43 Then
-            If TxtMoneda33.Text > 0 Then
+            If TxtMoneda33.Text <> "" AndAlso TxtMoneda33.Text > 0 Then
 
                 MostrarEnvase()
             Else
