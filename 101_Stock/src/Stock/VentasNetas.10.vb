@@ -112,12 +112,8 @@ Partial Public Class VentasNetas
 
             TxtMoneda11.Text = sentFuncion.Ajuste(Iva, canDecimales)
             TotalIva = 0
-            Iva = 0
+            Iva = sentFuncion.Ajuste(Iva, canDecimales)
         End If
-
-        ' VAT is taken out of a price that already includes 10%. For example, 110 taxed with no
-        ' discount gives 110 - 110/1.1 = 10. When Gravadas is 0, Iva keeps its earlier value.
-        If Not Gravadas = 0 Then Iva = sentFuncion.Ajuste(CDbl(Gravadas - xDescuento) - (Gravadas - xDescuento) / 1.1, canDecimales)
 
         doubleoxDescuento = Iva
         ' Turns the culture-formatted figure into a SQL literal, assuming the current culture uses
