@@ -44,10 +44,10 @@ Partial Public Class VentasNetas
         ' still hold the TxtMoneda19 and TxtMoneda20 values, not line amounts.
         If CALCIVA = 1 Then
 
-            ' A customer flagged exempt gets a zero divisor and zero rate, whatever the product
+            ' A customer flagged exempt gets a divisor of one and zero rate, whatever the product
             ' is.
             If sentFuncion.Validar_Tabla("CLIENTEEXENTO", "CLIENTES", "CODCLIENTE", TextBox2.Tag, EmpCodigo, True) = 1 Then
-                divisorIva = 0
+                divisorIva = 1
                 PorIva = 0
             Else
                 ' A zero in TxtMoneda6 marks the line as exempt. That picks the
@@ -64,7 +64,8 @@ Partial Public Class VentasNetas
 
             End If
         Else
-            divisorIva = gravada
+            ' An exempt customer's coefficient was set to 0 with its rate, so it divides by one.
+            divisorIva = If(gravada = 0, 1, gravada)
             PorIva = exenta
 
         End If
@@ -234,8 +235,8 @@ Partial Public Class VentasNetas
             detVentas.Rows(dr - 1)("CodMoneda") = sentFuncion.Validar_Tabla("CODMONEDA", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo, True)
             detVentas.Rows(dr - 1)("Exentabruta") = exentabruta
 
-            ' Zero tells agregarDetalle to select the last row.
-            ultimaLinea = 0
+            ' Minus one tells agregarDetalle to select the last row.
+            ultimaLinea = -1
 
         End If
 
@@ -456,7 +457,7 @@ Partial Public Class VentasNetas
         limpiarDetalle()
 
         ' A DataGridCell takes a row index and a column, here the first column.
-        If ultimaLinea = 0 Then
+        If ultimaLinea = -1 Then
             ultimaLinea = detVentas.Rows.Count - 1
         End If
 
