@@ -25,12 +25,12 @@ Partial Public Class VentasNetas
         If Me.cmdGrabar.Enabled Then
             If Me.cmdGrabar.Text = "&Grabar" Then
 
-                If Principal.SucursalTimbrado <> Strings.Left(TextBox4.Text.Trim(), 3) Then
+                If Me.TextBox4.Text.Length > 0 AndAlso Principal.SucursalTimbrado <> Strings.Left(TextBox4.Text.Trim(), 3) Then
                     Mensaje("El número de sucursal de la factura no corresponde a su sucursal")
                     TextBox4.Focus()
                     Exit Sub
                 End If
-                If Principal.PuntoExpedicion <> Mid(TextBox4.Text.Trim(), 4, 3) Then
+                If Me.TextBox4.Text.Length > 0 AndAlso Principal.PuntoExpedicion <> Mid(TextBox4.Text.Trim(), 4, 3) Then
                     Mensaje("El punto de expedición de la factura no corresponde a su máquina")
                     TextBox4.Focus()
                     Exit Sub
@@ -57,7 +57,7 @@ Partial Public Class VentasNetas
                     End If
                     If codigo = 0 Then
                         If (numero >= Val(rango1) And numero <= Val(rango2)) = False Then
-                            Mensaje("Numero fuera del rango para el tipo de comprobante " & numcompro & " en la Maquina " & Principal.IpMaquina2 & " !!!")
+                            Mensaje("Numero fuera del rango para el tipo de comprobante " & TextBox3.Text & " en la Maquina " & Principal.IpMaquina2 & " !!!")
                             TextBox3.Tag = 0
                             TextBox3.Text = ""
                             Label20.Text = ""
@@ -247,7 +247,8 @@ Partial Public Class VentasNetas
             Me.TextBox16.DataBindings.Add( _
             New System.Windows.Forms.Binding("Tag", dsCot, "Table.MONEDA2"))
         Catch
-
+            Me.TxtMoneda1.Text = ""
+            Me.TxtMoneda2.Text = ""
         Finally
             If Me.TxtMoneda1.Text.Length = 0 Or Me.TxtMoneda2.Text.Length = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & Me.TextBox5.Text & " , por favor ingrese una")
