@@ -56,6 +56,12 @@ Partial Public Class VentasOrdenes
                 precioventalista = dsDetalle.Rows(CantReg).Item("PRECIOVENTALISTA")
                 TxtMoneda31.TextoSQL(CDec(dsDetalle.Rows(CantReg).Item("COSTOPROMEDIO"))) 'costopromedio
 
+                ' A quote in another currency has its line amount converted at the same rates as
+                ' its unit price, before it is split into the totals.
+                If tipo = 1 AndAlso Not dsDetalle.Rows(CantReg).Item("MONEDAPRESUPUESTO") = TextBox6.Tag Then
+                    dsDetalle.Rows(CantReg).Item("IMPORTELINEA") = (CDec(dsDetalle.Rows(CantReg).Item("IMPORTELINEA")) * CDec(dsDetalle.Rows(CantReg).Item("COTIZACION"))) / CDec(TxtMoneda1.Text)
+                End If
+
                 ' An exempt customer puts the whole line amount in the exempt total whatever its
                 ' IVA. Otherwise a positive IVA puts it in the taxed total, and zero IVA in the
                 ' exempt total. The other box is set to 0, so exactly one of the two carries the
@@ -85,7 +91,7 @@ Partial Public Class VentasOrdenes
                                 ' before adding. For example, grid 3 plus quote 2 gives 5.
                                 cantidadAcumulada = CDec(tabladetalle.Rows(cant2).Item("CANTIDAD"))
                                 cantidadNueva = CDec(dsDetalle.Rows(CantReg).Item("CANTIDAD"))
-                                If dsDetalle.Rows(CantReg).Item("iva") > 0 Then
+                                If Not ClienteExento = 1 AndAlso dsDetalle.Rows(CantReg).Item("iva") > 0 Then
                                     precioAcumulado = CDec(tabladetalle.Rows(cant2).Item("GRAVADA"))
                                 Else
                                     precioAcumulado = CDec(tabladetalle.Rows(cant2).Item("EXENTA"))
@@ -152,8 +158,8 @@ Partial Public Class VentasOrdenes
                         ' Converts the stored unit price through its saved rate into the current
                         ' rate. For example, 10 * 7000 / 3500 = 20. A zero rate in TxtMoneda1
                         ' raises DivideByZeroException, and the Finally block still rebinds the
-                        ' grid. Only the unit price is converted; the exempt and taxed totals set
-                        ' above keep IMPORTELINEA as stored.
+                        ' grid. IMPORTELINEA was converted the same way before the exempt and
+                        ' taxed totals were set.
                         newCot = (CDec(dsDetalle.Rows(CantReg).Item("PRECIOVENTABRUTO")) * CDec(dsDetalle.Rows(CantReg).Item("COTIZACION"))) / Cotizacion
                         TxtMoneda4.TextoSQL(newCot)
                         PrecioVentaBruto = TxtMoneda4.Text
@@ -247,6 +253,10 @@ Partial Public Class VentasOrdenes
                 precioventalista = dsDetalle.Rows(CantReg).Item("PRECIOVENTALISTA")
                 TxtMoneda31.TextoSQL(CDec(dsDetalle.Rows(CantReg).Item("COSTOPROMEDIO"))) 'costopromedio
 
+                If tipo = 1 AndAlso Not dsDetalle.Rows(CantReg).Item("MONEDAPRESUPUESTO") = TextBox6.Tag Then
+                    dsDetalle.Rows(CantReg).Item("IMPORTELINEA") = (CDec(dsDetalle.Rows(CantReg).Item("IMPORTELINEA")) * CDec(dsDetalle.Rows(CantReg).Item("COTIZACION"))) / CDec(TxtMoneda1.Text)
+                End If
+
                 If Not ClienteExento = 1 Then
                     If dsDetalle.Rows(CantReg).Item("iva") > 0 Then
                         TxtMoneda5.Text = 0 'Total exenta 
@@ -269,7 +279,7 @@ Partial Public Class VentasOrdenes
                             If tabladetalle.Rows(cant2).Item("CODIGOBARRA") = dsDetalle.Rows(CantReg).Item("CODIGOBARRA") Then
                                 cantidadAcumulada = CDec(tabladetalle.Rows(cant2).Item("CANTIDAD"))
                                 cantidadNueva = CDec(dsDetalle.Rows(CantReg).Item("CANTIDAD"))
-                                If dsDetalle.Rows(CantReg).Item("iva") > 0 Then
+                                If Not ClienteExento = 1 AndAlso dsDetalle.Rows(CantReg).Item("iva") > 0 Then
                                     precioAcumulado = CDec(tabladetalle.Rows(cant2).Item("GRAVADA"))
                                 Else
                                     precioAcumulado = CDec(tabladetalle.Rows(cant2).Item("EXENTA"))
@@ -277,10 +287,9 @@ Partial Public Class VentasOrdenes
                                 importelinea = CDec(dsDetalle.Rows(CantReg).Item("IMPORTELINEA"))
                                 cantidadAcumulada = CDec(detVentas.Rows(cant2).Item("CANTIDAD"))
                                 cantidadNueva = CDec(dsDetalle.Rows(CantReg).Item("CANTIDAD"))
-                                ' Subtraction applies only when the grid already holds at least
-                                ' the source quantity. Otherwise the quantity box keeps the source
-                                ' row's own quantity set above, while the amounts below still take
-                                ' the difference.
+                                ' A source quantity above the grid quantity is capped at the grid
+                                ' quantity, so the whole line is removed.
+                                If cantidadNueva > cantidadAcumulada Then cantidadNueva = cantidadAcumulada
                                 If cantidadAcumulada >= cantidadNueva Then
                                     diferencia = cantidadAcumulada - cantidadNueva
                                     If diferencia = 0 Then
