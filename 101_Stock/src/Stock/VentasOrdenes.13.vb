@@ -383,7 +383,7 @@ Partial Public Class VentasOrdenes
             Next
 
         Catch ex As Exception
-
+            Mensaje("No se pudieron cargar todas las cuotas", WinPopup1)
         Finally
             ' The grid style is applied even when loading fails part way.
             MakeDataStyleCobranza()
