@@ -234,14 +234,14 @@ Partial Public Class VentasOrdenes
     Private Sub MakeDataSetPresupuestoVenta()
 
         ' EstadoDetalle8 = 2 means a row loaded by CargarLineaPresupuestoVenta is being edited. In
-        ' that case the row at Linea_3 - 1 is overwritten in place. Both flags are then cleared,
+        ' that case the row at Linea_8 - 1 is overwritten in place. Both flags are then cleared,
         ' so the next call appends a new row.
         If EstadoDetalle8 = 2 Then 'estado de modificacion de un item de la grilla, reemplaza el viejo por el nuevo
 
-            dtPresupuestoVenta.Rows(Linea_3 - 1)("CodComprobante") = TextBox8.Tag
-            dtPresupuestoVenta.Rows(Linea_3 - 1)("CodExpedicion") = TextBox5.Tag
-            dtPresupuestoVenta.Rows(Linea_3 - 1)("Comprobante") = TextBox8.Text
-            dtPresupuestoVenta.Rows(Linea_3 - 1)("Numero") = TextBox5.Text
+            dtPresupuestoVenta.Rows(Linea_8 - 1)("CodComprobante") = TextBox8.Tag
+            dtPresupuestoVenta.Rows(Linea_8 - 1)("CodExpedicion") = TextBox5.Tag
+            dtPresupuestoVenta.Rows(Linea_8 - 1)("Comprobante") = TextBox8.Text
+            dtPresupuestoVenta.Rows(Linea_8 - 1)("Numero") = TextBox5.Text
 
             Linea_8 = 0
             EstadoDetalle8 = 0
