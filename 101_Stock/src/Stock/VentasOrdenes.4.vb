@@ -64,10 +64,10 @@ Partial Public Class VentasOrdenes
                 ' An "add" node with no key attribute makes GetNamedItem return Nothing, and
                 ' reading .Value then throws.
                 If nodo.Attributes.GetNamedItem("key").Value = "VentasColor1" Then
-                    TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "VentasColor2" Then
-                    BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
@@ -80,6 +80,7 @@ Partial Public Class VentasOrdenes
     End Sub
 
     Private Sub _Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        Try
         Dim asm As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
         Dim pothRoot As String = asm.Location
 
@@ -103,6 +104,8 @@ Partial Public Class VentasOrdenes
         Next
 
         doc.Save(fileXML.FullName)
+        Catch ex As Exception
+        End Try
     End Sub
     Private Sub Salir(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         Dim KeyAscii As Short = Asc(e.KeyChar)
