@@ -289,6 +289,7 @@ Partial Public Class VentasOrdenes
 
             Dim dg As DataGrid = CType(sender, DataGrid)
             Dim ht As DataGrid.HitTestInfo = dg.HitTest(e.X, e.Y)
+            If ht.Row < 0 Or ht.Row >= dtPresupuestoVenta.Rows.Count Then Exit Sub
             ' Toggles the row. TextBox5.Tag must hold the row's CODEXPEDICION before CargarDetalle
             ' or EliminaDetalle runs, because both are called with that code set.
             If dtPresupuestoVenta.Rows(ht.Row).Item("MARCA") = 0 Then
@@ -321,7 +322,7 @@ Partial Public Class VentasOrdenes
             Me.Label9.Text = TxtMoneda32.Text.Trim
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
         End Try
     End Sub
