@@ -30,8 +30,7 @@ Partial Public Class VentasPDVnuevo
         J = 1
 
         ' Up to five passes over the price rows, each with looser matching rules. Setting J = 5
-        ' ends the passes after the current one, but the inner loop still runs to the last row, so
-        ' the last matching row in that pass wins.
+        ' and leaving the rows ends the passes with this price, so the first matching row wins.
         Do Until J > 5
 
             For I = 0 To detPrecio.Rows.Count - 1 Step 1
@@ -62,6 +61,7 @@ Partial Public Class VentasPDVnuevo
                             txtPrecio.Text = detPrecio.Rows(I).Item("precioventa")
                             PRECIOGUARDADO = CDec(txtPrecio.Text)
                             J = 5
+                            Exit For
                         End If
                     Case 2
                         ' Pass 2 ignores customer type and priority.
@@ -71,11 +71,13 @@ Partial Public Class VentasPDVnuevo
                             PRECIOGUARDADO = CDec(txtPrecio.Text)
 
                             J = 5
+                            Exit For
                         End If
                     Case 3
                         If (detPrecio.Rows(I).Item("CODLISTA") = codlista) And (detPrecio.Rows(I).Item("codtipocliente") = tipocliente) And (detPrecio.Rows(I).Item("codmoneda") = TextBox15.Tag) Then
                             PRECIOGUARDADO = CDec(txtPrecio.Text)
                             J = 5
+                            Exit For
                         End If
 
                     Case 4
@@ -93,6 +95,7 @@ Partial Public Class VentasPDVnuevo
                             PRECIOGUARDADO = CDec(txtPrecio.Text)
 
                             J = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(I).Item("codtipocliente") = codtipocliente Then
