@@ -69,6 +69,7 @@ Partial Public Class VentasPDVnuevo
 
             Dim codTipoComprobante As Long
 
+            nomImpresora = ""
             ' The PED document type is looked up for this company. 0 means it is not defined.
             codTipoComprobante = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", "PED", CStr(EmpCodigo))
             If codTipoComprobante = 0 Then
@@ -82,10 +83,13 @@ Partial Public Class VentasPDVnuevo
                             nomImpresora = dr("impresora")
                         End While
                     Catch
+                        Throw
                     Finally
                         dr.Close()
                     End Try
-                Catch
+                Catch ex As Exception
+                    nomImpresora = ""
+                    Mensaje("Error al buscar la impresora: " & ex.Message)
                 End Try
             End If
 
