@@ -52,7 +52,7 @@ Partial Public Class VentasPDVnuevo
         PorDesc = PorcenDesc
 
         ' The cap applies to TotalDesc, Descuento and the stored PorDesc. Exenta and Gravada below
-        ' use PorcenDesc as entered.
+        ' use the capped PorDesc as well.
         If PorDesc > 100 Then
             PorDesc = 100
         End If
@@ -63,7 +63,7 @@ Partial Public Class VentasPDVnuevo
         If (TxtMoneda6.Text = 0 And PorcenDesc <> 100) Or PorIva = 0 Then 'excento
             ' The unit discount is rounded before multiplying. With Cantidad 3, Precio 100,
             ' PorcenDesc 10 and canDecimales 0: 3 * (100 - 10) = 270.
-            TotalExenta = Math.Round(Cantidad * (Precio - Math.Round((Precio * PorcenDesc / 100), canDecimales)), canDecimales)
+            TotalExenta = Math.Round(Cantidad * (Precio - Math.Round((Precio * PorDesc / 100), canDecimales)), canDecimales)
 
             TotalGravada = 0
             TotalIva = 0
@@ -73,7 +73,7 @@ Partial Public Class VentasPDVnuevo
 
         Else
             TotalExenta = 0
-            TotalGravada = Math.Round(Cantidad * (Precio - Math.Round((Precio * PorcenDesc / 100), canDecimales)), canDecimales)
+            TotalGravada = Math.Round(Cantidad * (Precio - Math.Round((Precio * PorDesc / 100), canDecimales)), canDecimales)
             If precioNeto = 0 Then
                 precioNeto = Precio - TotalDesc
             End If
@@ -180,8 +180,8 @@ Partial Public Class VentasPDVnuevo
             detVentas.Rows(lin - 1)("ultimocostopaquete") = UltimoCostoPaquete
             detVentas.Rows(lin - 1)("costopppaquete") = CostoPPPaquete
             detVentas.Rows(lin - 1)("CantPaquete") = TxtMoneda32.Text
-            ' Zero tells agregarDetalle to move the cursor to the last row.
-            ultimaLinea = 0
+            ' Minus one tells agregarDetalle to move the cursor to the last row.
+            ultimaLinea = -1
         End If
         MakeTotales()
     End Sub
@@ -375,7 +375,7 @@ Partial Public Class VentasPDVnuevo
                 ' table.
                 limpiarDetalle()
 
-                If ultimaLinea = 0 Then
+                If ultimaLinea = -1 Then
                     ultimaLinea = detVentas.Rows.Count - 1
                 End If
                 Dim NewCell As DataGridCell = New DataGridCell(ultimaLinea, 0)
@@ -393,13 +393,14 @@ Partial Public Class VentasPDVnuevo
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text <> "agregarNuevoDetalle()" Then Exit Sub
             TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
 
