@@ -874,8 +874,8 @@ Partial Public Class VentasPorLocal
         If TextBox15.Text.Trim.Length <> 0 Then
             Try
                 TextBox15.Text = CDate(TextBox15.Text)
-                If TextBox15.Text.Trim.Length <> 0 Then
-                    If (CDate(TextBox15.Text) > CDate(TextBox15.Text)) Then
+                If TextBox5.Text.Trim.Length <> 0 Then
+                    If (CDate(TextBox15.Text) > CDate(TextBox5.Text)) Then
                         Mensaje("La fecha Hasta debe ser mayor")
                         TextBox15.Focus()
                     End If
