@@ -876,14 +876,14 @@ Partial Public Class VentasPorLocalCodigoMadre
     End Sub
 
     ''' <summary>
-    ''' Compares the "from" and "to" boxes as text, not as numbers. "9" &gt; "10" because "9" sorts
-    ''' after "1", so a 9 to 10 range is rejected. Only the branch, family, line and product pairs
+    ''' Compares the branch pair as numbers, as the query does, and the other pairs as text, where
+    ''' "9" &gt; "10" because "9" sorts after "1". Only the branch, family, line and product pairs
     ''' are checked here. The first failing pair shows the message, focuses its "to" box and stops.
     ''' </summary>
     Public Function Validaciones() As Boolean
 
         If TextBox1.Text.Trim.Length <> 0 And TextBox2.Text.Trim.Length <> 0 Then
-            If TextBox1.Text > TextBox2.Text Then
+            If Val(TextBox1.Text.Trim) > Val(TextBox2.Text.Trim) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox2.Focus()
                 Return False
@@ -1116,9 +1116,9 @@ Partial Public Class VentasPorLocalCodigoMadre
 
             Try
                 TextBox15.Text = CDate(TextBox15.Text)
-                If TextBox15.Text.Trim.Length = 0 Then
+                If TextBox5.Text.Trim.Length = 0 Then
                 Else
-                    If CDate(TextBox15.Text) > CDate(TextBox15.Text) Then
+                    If CDate(TextBox15.Text) > CDate(TextBox5.Text) Then
                         Mensaje("La fecha Hasta debe ser mayor")
                         TextBox15.Focus()
                     Else
