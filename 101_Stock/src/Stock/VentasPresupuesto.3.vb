@@ -12,7 +12,7 @@ Partial Public Class VentasPresupuesto
     Inherits System.Windows.Forms.Form
     ''' <summary>
     ''' Color1 and Color2 hold the colour names that _Closing writes back. Configuraciones reads
-    ''' them with Color.FromName on the next load.
+    ''' them with AColor on the next load.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
@@ -74,10 +74,10 @@ Partial Public Class VentasPresupuesto
         For Each oXmlNode In oXmlElement
             If (oXmlNode.Name = "add") Then
                 If oXmlNode.Attributes.GetNamedItem("key").Value = "VentasColor1" Then
-                    TopLeftColor.Color = Color.FromName(oXmlNode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(oXmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If oXmlNode.Attributes.GetNamedItem("key").Value = "VentasColor2" Then
-                    BottomRightColor.Color = Color.FromName(oXmlNode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(oXmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -140,7 +140,7 @@ Partial Public Class VentasPresupuesto
             If cmdCancelar.Enabled = True Then
                 Cancelar()
             Else
-                Dim oAcceso As New AccesoAutorizado
+                Using oAcceso As New AccesoAutorizado
                 oAcceso.ShowDialog()
                 ' The dialog reports success through its Tag. If Tag is not True, Escape does
                 ' nothing and the form stays open.
@@ -157,6 +157,7 @@ Partial Public Class VentasPresupuesto
                         Me.Close()
                     End If
                 End If
+                End Using
             End If
         End If
     End Sub
