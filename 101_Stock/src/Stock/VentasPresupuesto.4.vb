@@ -92,6 +92,8 @@ Partial Public Class VentasPresupuesto
             Call TxtMoneda2.DataBindings.Clear()
             Call TxtMoneda1.TextoSQL(TxtMoneda1.Text)
             Call TxtMoneda2.TextoSQL(TxtMoneda2.Text)
+            Call TextBox15.DataBindings.Clear()
+            Call TextBox16.DataBindings.Clear()
             Call TextBox15.DataBindings.Add(New Binding("Tag", ds, "Table.MONEDA1"))
             Call TextBox16.DataBindings.Add(New Binding("Tag", ds, "Table.MONEDA2"))
 
