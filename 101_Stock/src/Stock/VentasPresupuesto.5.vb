@@ -38,7 +38,7 @@ Partial Public Class VentasPresupuesto
     End Sub
 
     Private Sub bt_salir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_salir.Click
-        Dim Autorizar = New AccesoAutorizado()
+        Using Autorizar As New AccesoAutorizado()
         Autorizar.ShowDialog()
         If Autorizar.Tag = True Then
 
@@ -52,14 +52,15 @@ Partial Public Class VentasPresupuesto
 
 
         End If
+        End Using
     End Sub
 
     Private Sub TextBox19_Validated(sender As Object, e As EventArgs) Handles TextBox19.Validated
-        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdGrabar, TextBox3, Label68, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", EmpCodigo), WinPopup1)
+        Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdGrabar, TextBox19, Label68, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", EmpCodigo), WinPopup1)
         Dim correlativoComprobante As String
         If cmdGrabar.Enabled = True Then
             If TextBox19.Text <> "" Then
-                Label68.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPROBANTE", TextBox19.Text, EmpCodigo)
+                Label68.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox19.Text, EmpCodigo)
                 If TextBox19.Text = "CON" Then
                     correlativoComprobante = "CON"
                 End If
@@ -100,7 +101,7 @@ Partial Public Class VentasPresupuesto
                 Else
                     Dim cont As Integer
                     Dim numero As String
-                    numero = TextBox19.Text.Trim()
+                    numero = TextBox13.Text.Trim()
 
                     If numero.Trim.Length < 7 Then
                         For cont = 1 To 7 - numero.Trim.Length
@@ -109,7 +110,7 @@ Partial Public Class VentasPresupuesto
                     End If
 
                     TextBox13.Tag = numero
-                    TextBox13.Text = ""
+                    TextBox13.Text = numero
                     TextBox4.Text = Principal.IpMaquinaSuc + Principal.IpMaquina + TextBox19.Text
                 End If
 
@@ -128,7 +129,7 @@ Partial Public Class VentasPresupuesto
                 Dim numVenta As Long
                 Dim validaNroComprobante As Long
                 numVenta = TextBox19.Tag
-                validaNroComprobante = sentFuncion.Validar_Tabla("codventa", "Ventas", "NUMVENTA", TextBox19.Text, Principal.EmpCodigo & " AND CODCOMPROBANTE = " & numVenta & " AND CODSUCURSAL = " & TextBox17.Tag & " AND NROTIMBRADO = '" & NroTimbrado & "'")
+                validaNroComprobante = sentFuncion.Validar_Tabla("codventa", "Ventas", "NUMVENTA", TextBox13.Text, Principal.EmpCodigo & " AND CODCOMPROBANTE = " & numVenta & " AND CODSUCURSAL = " & TextBox17.Tag & " AND NROTIMBRADO = '" & NroTimbrado & "'")
                 If validaNroComprobante > 0 Then
                     Mensaje("Número de comprobante ya existe!!!")
                     TextBox13.Text = ""
