@@ -191,7 +191,7 @@ Partial Public Class VentasPunto
         For i = 0 To dtTarjeta.Rows.Count - 1
 
 
-            If codTarjeta = dtTarjeta.Rows(i).Item("CodTarjeta") Then
+            If codTarjeta = dtTarjeta.Rows(i).Item("CodTarjeta") AndAlso Not (modificarTarjeta AndAlso dtTarjeta.Rows(i).Item("Linea") = dtFormaCobro.Rows(lineaCobro).Item("Linea")) Then
 
                 If Tarjeta = dtTarjeta.Rows(i).Item("Numero") Then
 
