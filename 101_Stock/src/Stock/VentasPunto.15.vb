@@ -495,7 +495,7 @@ Partial Public Class VentasPunto
 
     Private Sub TextBox23_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox23.KeyDown
         If e.KeyCode = Keys.Up Then
-            Me.TextBox28.Focus()
+            Me.TxtMoneda28.Focus()
         ElseIf e.KeyCode = Keys.Down Then
             Me.TextBox24.Focus()
         End If
@@ -605,12 +605,13 @@ Partial Public Class VentasPunto
     End Sub
 
     Private Sub Panel3_VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Panel3.VisibleChanged
-        ' Hiding the panel clears payment, cheque and card entry and resets the modify flags, so
-        ' the next opening starts with new entries.
+        ' Hiding the panel clears payment, cheque, card and credit note entry and resets the modify
+        ' flags, so the next opening starts with new entries.
         If Me.Panel3.Visible = False Then
             LimpiarFormaCobro()
             LimpiarCheque()
             LimpiarTarjeta()
+            LimpiarNotaCredito()
             modificarFormaCobro = False
             modificarCheque = False
             modificarTarjeta = False
