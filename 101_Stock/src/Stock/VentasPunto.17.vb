@@ -173,6 +173,7 @@ Partial Public Class VentasPunto
                                             ' invoice and its delivery note.
                                             Dim numMotivoAnulacionSET As Short = frmMov.cbxMotivoSET.SelectedValue
                                             Dim mensajeSET As String = frmMov.cbxMotivoSET.Text
+                                            frmMov.Dispose()
                                             Dim cdc As String = sentFuncion.Descripcion_Tabla_SinEmpresa("CDC", "VENTASDE", "CODVENTA", TextBox1.Text)
                                             ' The establishment code is the first three characters
                                             ' of the invoice number. A shorter TextBox4 text makes
@@ -261,6 +262,8 @@ Partial Public Class VentasPunto
                                             ' path that follows.
                                             exe = ex
                                         End Try
+                                        cm.Dispose()
+                                        cn.Dispose()
                                         ' The shopping API is told about the cancellation only
                                         ' after the local cancellation succeeded.
                                         Await sentAPIShopping.EnviarAPIShopping(TextBox1.Text, "AFACT")
