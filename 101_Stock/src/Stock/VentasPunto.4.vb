@@ -291,7 +291,7 @@ Partial Public Class VentasPunto
         Dim cantidad As Boolean = TxtMoneda3.Text = 0
         If cantidad = True Then
             Mensaje("Ingrese la cantidad")
-            txtFocus.Text = "nolimpia"
+            txtFocus.Text = "nolimpiar"
             TxtMoneda3.Focus()
             Exit Sub
         End If
