@@ -220,8 +220,8 @@ Partial Public Class VentasPunto
         lblDataBind.DataBindings.Add(New System.Windows.Forms.Binding("Tag", Me.dsMoverVentasPunto, "Table.electronico"))
         lblDatoComprobanteDE.Visible = (lblDataBind.Tag = 1)
 
-        ' This status lookup uses DevolucionDE.getDatosTabla.
-        lblDatoComprobanteDE.Text = "Estado Comprobante Electronico: " + dSource.GetEstadoComprobante(Val(Me.TextBox1.Text.Trim), DevolucionDE.getDatosTabla)
+        ' This status lookup uses VentaDE.getDatosTabla.
+        lblDatoComprobanteDE.Text = "Estado Comprobante Electronico: " + dSource.GetEstadoComprobante(Val(Me.TextBox1.Text.Trim), VentaDE.getDatosTabla)
         lblDataBind.Dispose()
         '++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
 
@@ -239,6 +239,7 @@ Partial Public Class VentasPunto
         TxtMoneda17.TextoSQL(TxtMoneda17.Text)
         TxtMoneda25.TextoSQL(TxtMoneda25.Text)
         TxtMoneda27.TextoSQL(TxtMoneda27.Text)
+        TxtMoneda31.TextoSQL(TxtMoneda31.Text)
 
         'carga detalle
         CargarDetalle()
