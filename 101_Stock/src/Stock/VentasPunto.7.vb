@@ -77,7 +77,7 @@ Partial Public Class VentasPunto
                     limiteautorizado = TxtMoneda12.Text * cotizaciondolar
                     limiteacumulacion = 0
 
-                    If limiteacumulacion < limiteautorizado Then
+                    If limiteacumulacion > limiteautorizado Then
                         MessageBox.Show("Este cliente supera su límite de crédito definido!!" & vbCrLf & _
                                         "Consulte con el Administrador.", Me.Text, MessageBoxButtons.OK, _
                                          MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
