@@ -23,7 +23,7 @@ Partial Public Class VentasPunto
         ruc = ruc.Trim()
         ' A RUC that is not empty must contain a hyphen that separates the base number from the
         ' check digit.
-        If ruc <> "" And ruc.LastIndexOf("-") = -1 And codIdentificacion <> 16 Then
+        If ruc <> "" And (ruc.LastIndexOf("-") = -1 Or ruc.EndsWith("-")) And codIdentificacion <> 16 Then
             Mensaje("El RUC cliente no posee un RUC válido, favor verificar!")
             CargarCliente()
             Exit Sub
@@ -32,7 +32,7 @@ Partial Public Class VentasPunto
         If ruc <> "" And ruc.LastIndexOf("-") > -1 And codIdentificacion <> 16 Then
             ' Only the one character after the last hyphen is compared. For "80012345-6" the base
             ' is "80012345" and the digit is "6". A RUC ending in a hyphen has nothing to read,
-            ' and Substring then throws.
+            ' and is rejected by the check above.
             dvRUC = ruc.Substring(ruc.LastIndexOf("-") + 1, 1)
             dv = getDV(ruc.Substring(0, ruc.LastIndexOf("-")))
 
