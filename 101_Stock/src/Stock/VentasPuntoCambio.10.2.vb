@@ -316,10 +316,11 @@ Partial Public Class VentasPuntoCambio
             cantidadcuotasTar = NumericUpDown2.Value
             vencimientotar = TextBox20.Text.Trim
             For i As Integer = 0 To dtTarjeta.Rows.Count - 1
-                If codTarjeta = dtTarjeta.Rows(i).Item("CodTarjeta") Then
+                If codTarjeta = dtTarjeta.Rows(i).Item("CodTarjeta") AndAlso (Not modificarTarjeta OrElse dtFormaCobro.Rows(lineaCobro).Item("Linea") <> dtTarjeta.Rows(i).Item("Linea")) Then
                     If Tarjeta = dtTarjeta.Rows(i).Item("Numero") Then
                         TabControl1.SelectedTab = TabPage4
                         Mensaje("Ya ha ingresado esta Tarjeta")
+                        aceptar = False
                         TextBox31.Focus()
                         Exit Sub
                     End If
@@ -466,9 +467,10 @@ Partial Public Class VentasPuntoCambio
                 End If
             End If
             For i As Integer = 0 To dtNotaCredito.Rows.Count - 1
-                If NumNotaCredito = dtNotaCredito.Rows(i).Item("Numero") Then
+                If NumNotaCredito = dtNotaCredito.Rows(i).Item("Numero") AndAlso (Not modificarNotaCredito OrElse dtFormaCobro.Rows(lineaCobro).Item("Linea") <> dtNotaCredito.Rows(i).Item("Linea")) Then
                     TabControl1.SelectedTab = TabPage5
                     Mensaje("Ya ha ingresado este Número")
+                    aceptar = False
                     TextBox33.Focus()
                     Exit Sub
                 End If
