@@ -347,7 +347,7 @@ Partial Public Class VentasPuntoCambio
             Exit Sub
         End If
 
-        If CDec(TxtMoneda30.Text.Trim) = 0 Then
+        If TxtMoneda30.Text.Trim = "" OrElse CDec(TxtMoneda30.Text.Trim) = 0 Then
             Mensaje("Ingrese una cotizacion")
             TxtMoneda30.Focus()
             Exit Sub
@@ -366,9 +366,12 @@ Partial Public Class VentasPuntoCambio
         End If
 
         If modificarFormaCobro = False Then 'si es un ingreso nuevo
-            ' A new line is numbered one past the current row count. An edit keeps its existing
-            ' number.
-            lineaCobro = dtFormaCobro.Rows.Count() + 1
+            ' A new line is numbered one past the highest existing number. An edit keeps its
+            ' existing number.
+            lineaCobro = 1
+            For Each filaCobro As DataRow In dtFormaCobro.Rows
+                If filaCobro.RowState <> DataRowState.Deleted AndAlso CInt(filaCobro.Item("Linea")) >= lineaCobro Then lineaCobro = CInt(filaCobro.Item("Linea")) + 1
+            Next
         End If
 
         cotizacion1.Text = TxtMoneda30.Text
@@ -394,7 +397,7 @@ Partial Public Class VentasPuntoCambio
                 AgregarNotaCredito()
             Case Else
                 ' Any other code beginning with NC is also treated as a credit note.
-                If TextBox23.Text.Trim.Substring(0, 2) = "NC" Then AgregarNotaCredito()
+                If TextBox23.Text.Trim.StartsWith("NC") Then AgregarNotaCredito()
         End Select
         '*******************************************************
 
@@ -453,7 +456,7 @@ Partial Public Class VentasPuntoCambio
                     Case "NC2"
                         EliminaNotaCredito()
                     Case Else
-                        If nameFormaCobro.Substring(0, 2) = "NC" Then EliminaNotaCredito()
+                        If nameFormaCobro.StartsWith("NC") Then EliminaNotaCredito()
                 End Select
 
                 ' Rows added through Rows.Add are in the Added state, so Delete removes them at
