@@ -69,7 +69,7 @@ Partial Public Class VentasPuntoCambio
                         descu = (canti * preuve * porDescuento) / 100
                         descu = System.Math.Round(descu, canDecimales)
                         detVentasPunto.Rows(i)("Descuento") = descu
-                        detVentasPunto.Rows(i)("precioventaneto") = detVentasPunto.Rows(i)("precioventabruto") - descu
+                        detVentasPunto.Rows(i)("precioventaneto") = detVentasPunto.Rows(i)("precioventabruto") - System.Math.Round((preuve * porDescuento) / 100, canDecimales)
                         MakeTotales()
                     Next
                 End If
