@@ -249,6 +249,7 @@ Partial Public Class VentasPuntoCambio
 
             Dim i As Integer
             For i = 0 To dtTarjeta.Rows.Count - 1
+                If modificarTarjeta = True AndAlso dtFormaCobro.Rows(lineaCobro).Item("Linea") = dtTarjeta.Rows(i).Item("Linea") Then Continue For
 
                 If codTarjeta = dtTarjeta.Rows(i).Item("CodTarjeta") Then
                     If Tarjeta = dtTarjeta.Rows(i).Item("Numero") Then
@@ -396,6 +397,18 @@ Partial Public Class VentasPuntoCambio
 
             NumNotaCredito = TextBox33.Text
 
+            Dim i As Integer
+            For i = 0 To dtNotaCredito.Rows.Count - 1
+                If modificarNotaCredito = True AndAlso dtFormaCobro.Rows(lineaCobro).Item("Linea") = dtNotaCredito.Rows(i).Item("Linea") Then Continue For
+                If NumNotaCredito = dtNotaCredito.Rows(i).Item("Numero") Then
+                    TabControl1.SelectedTab = TabPage5
+                    Mensaje("Ya ha ingresado este Número")
+                    aceptar = False
+                    TextBox33.Focus()
+                    Exit Sub
+                End If
+            Next
+
             CodigoTipoComprobantenc = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox23.Text, EmpCodigo)
             respuesta = sentFuncion.Validar_Tabla("CODDEVOLUCION", "DEVOLUCION", "NUMDEVOLUCION", TextBox33.Text, EmpCodigo & " AND CODCOMPROBANTE = " & CodigoTipoComprobantenc & " ")
             respuestanc = sentFuncion.Validar_Tabla("CODFORMACOBRO", "CAJANOTACREDITO", "NUMNOTACREDITO = '" & TextBox33.Text.Replace("'", "''") & "' AND CODCOMPROBANTE = " & CodigoTipoComprobantenc & " ---------- ", "", EmpCodigo)
@@ -423,16 +436,6 @@ Partial Public Class VentasPuntoCambio
                     TxtMoneda28.Text = Seldevolucion
                     TxtMoneda28.TextoSQL(TxtMoneda28.Text)
                 End If
-
-                Dim i As Integer
-                For i = 0 To dtNotaCredito.Rows.Count - 1
-                    If NumNotaCredito = dtNotaCredito.Rows(i).Item("Numero") Then
-                        TabControl1.SelectedTab = TabPage5
-                        Mensaje("Ya ha ingresado este Número")
-                        TextBox33.Focus()
-                        Exit Sub
-                    End If
-                Next
 
                 LimpiarNotaCredito()
 
