@@ -556,6 +556,7 @@ Partial Public Class VentasPuntoCambio
                 PorcientoDescuento = Math.Round(PorcientoDescuento, 2)
                 Mensaje("UD. necesita autorización para realizar un Descuento mayor a  " & PorcientoDescuento & " % !!...")
                 TxtMoneda17.TextoSQL(0)
+                porc = 0
                 TxtMoneda17.Focus()
             End If
             ' When CALCDESC is 1 the detail rows are left untouched and only MakeTotales runs.
