@@ -352,7 +352,7 @@ Partial Public Class VentasPuntoCambio
             Me.TextBox9.Focus()
         End If
 
-        If Me.txtFocus.Text = "nolimpiar" Then
+        If Me.txtFocus.Text = "nolimpia" Then
             Me.TextBox9.Focus()
         End If
 
