@@ -145,21 +145,23 @@ Partial Public Class VentasPuntoCambio
             Exit Sub
         End If
 
-        If TextBox1.Text = sentVentasPunto.ModificaNroFactura(TextBox6.Tag, UsuCodigo, EmpCodigo, TextBox17.Tag, TextBox2.Tag, TextBox3.Tag, Val(codcompro), TextBox4.Text, TextBox5.Text, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TxtMoneda7.TxtMonedaBase, TxtMoneda8.Tag, TxtMoneda11.Tag, TxtMoneda10.TxtMonedaBase, TxtMoneda17.TxtMonedaBase, TextBox7.Tag, Result, TextBox11.Text, detVentasPunto, detCobranza, TextBox13.Text, TextBox18.Text, IpMaquina, NumCaja, vuelto, dtFormaCobro, dtCheque, dtTarjeta, dtNotaCredito, tipoprecio, TxtMoneda31.Text, CodEncargado, PorEncargado, PorVendedor, IpMaquinaSuc, IpMaquina, TxtMoneda12.TxtMonedaBase, TextBox21.Text, Val(TextBox1.Text), ActuaFactura, FctNueva1, Cont1111, TextBox34.Text, TextBox35.Text) Then
+        If sentVentasPunto.ModificaNroFactura(TextBox6.Tag, UsuCodigo, EmpCodigo, TextBox17.Tag, TextBox2.Tag, TextBox3.Tag, Val(codcompro), TextBox4.Text, TextBox5.Text, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TxtMoneda7.TxtMonedaBase, TxtMoneda8.Tag, TxtMoneda11.Tag, TxtMoneda10.TxtMonedaBase, TxtMoneda17.TxtMonedaBase, TextBox7.Tag, Result, TextBox11.Text, detVentasPunto, detCobranza, TextBox13.Text, TextBox18.Text, IpMaquina, NumCaja, vuelto, dtFormaCobro, dtCheque, dtTarjeta, dtNotaCredito, tipoprecio, TxtMoneda31.Text, CodEncargado, PorEncargado, PorVendedor, IpMaquinaSuc, IpMaquina, TxtMoneda12.TxtMonedaBase, TextBox21.Text, Val(TextBox1.Text), ActuaFactura, FctNueva1, Cont1111, TextBox34.Text, TextBox35.Text) <> 0 Then
 
-        End If
-        ' A nonzero code reloads the sale through AsignarDataBindsBuscar. It then clears
-        ' TextBox21, TextBox34, TextBox35 and Label72 so the next change starts empty.
-        If TextBox1.Text <> 0 Then
-            Dim Codventa As Long
-            Mensaje("El registro se grabado correctamente")
-            CargarDatos = True
-            Codventa = TextBox1.Text
-            AsignarDataBindsBuscar(Codventa)
-            TextBox21.Text = ""
-            TextBox34.Text = ""
-            TextBox35.Text = ""
-            Label72.Text = ""
+            ' A nonzero code reloads the sale through AsignarDataBindsBuscar. It then clears
+            ' TextBox21, TextBox34, TextBox35 and Label72 so the next change starts empty.
+            If TextBox1.Text <> 0 Then
+                Dim Codventa As Long
+                Mensaje("El registro se grabado correctamente")
+                CargarDatos = True
+                Codventa = TextBox1.Text
+                AsignarDataBindsBuscar(Codventa)
+                TextBox21.Text = ""
+                TextBox34.Text = ""
+                TextBox35.Text = ""
+                Label72.Text = ""
+            End If
+        Else
+            Mensaje("El registro no se ha grabado")
         End If
 
 
