@@ -197,7 +197,7 @@ Partial Public Class VentasPuntoCambio
             Exit Sub
         End If
         If TextBox34.Text = "" And TextBox35.Text = "" And TextBox21.Text <> "" Then
-            If sentFuncion.Validar_Tabla("codventa", "VENTAS", "NUMVENTA", TextBox21.Text, EmpCodigo & " AND CODCOMPROBANTE = " & TextBox3.Tag & "  AND CODSUCURSAL = " & TextBox17.Tag & "AND NROTIMBRADO =" & TextBox37.Text & "") > 0 Then
+            If sentFuncion.Validar_Tabla("codventa", "VENTAS", "NUMVENTA", TextBox21.Text, EmpCodigo & " AND CODCOMPROBANTE = " & TextBox3.Tag & "  AND CODSUCURSAL = " & TextBox17.Tag & "AND NROTIMBRADO =" & CLng(Val(TextBox37.Text.Trim)) & "") > 0 Then
                 Mensaje("Número de Comprobante ya Existe.!!!")
                 TextBox21.Text = ""
                 TextBox21.Focus()
@@ -422,6 +422,7 @@ Partial Public Class VentasPuntoCambio
                     Else
                         TextBox2.Focus()
                     End If
+                    AuxCliente.Dispose()
                 Else
                     TextBox7.Focus()
                 End If
