@@ -56,7 +56,7 @@ Partial Public Class VentasPuntoCambio
             If Me.cmdGrabar.Enabled Then
                 For j = 0 To detVentasPunto.Rows.Count - 1
                     Dim vven As Decimal
-                    detVentasPunto.Rows(j)("Descuento") = i
+                    detVentasPunto.Rows(j)("Descuento") = Math.Round((CDec(detVentasPunto.Rows(j)("Exenta")) + CDec(detVentasPunto.Rows(j)("Gravada"))) * CDec(txtmoneda17.Text) / 100, canDecimales)
                     vven = 0
                     If detVentasPunto.Rows(j)("PorIva") = "0" Then
                         ' The net price is the gross price less the rounded discount. For example,
@@ -91,10 +91,10 @@ Partial Public Class VentasPuntoCambio
             If Val(txtmoneda17.Text) > 0 Then
                 Dim desc As Decimal = b * CDec(txtmoneda17.Text) / 100
                 desc = Math.Round(desc, canDecimales)
-                ' With a discount, VAT is taken as one eleventh of the discounted taxed total,
-                ' rounded to whole units. For example, b = 11000 at 10 % gives desc 1100 and
-                ' (11000 - 1100) / 11 = 900.
-                iva = Math.Round((b - desc) / 11, 0)
+                ' With a discount, VAT is taken from each row's discounted taxed amount at its own
+                ' rate, rounded to whole units. For example, 11000 at 10 % with PorIva 10 gives
+                ' (11000 - 1100) * 10 / 100 = 990, as the rows' VAT is added to their price.
+                iva = IvaConDescuento(CDec(txtmoneda17.Text))
                 iva = Math.Round(iva, canDecimales)
             End If
             TxtMoneda11.Text = iva
@@ -104,7 +104,7 @@ Partial Public Class VentasPuntoCambio
             If Val(txtmoneda17.Text) > 0 Then
                 Dim desc As Decimal = b * CDec(txtmoneda17.Text) / 100
                 desc = Math.Round(desc, canDecimales)
-                iva = Math.Round((b - desc) / 11, 0)
+                iva = IvaConDescuento(CDec(txtmoneda17.Text))
                 iva = Math.Round(iva, canDecimales)
             End If
 
@@ -145,6 +145,18 @@ Partial Public Class VentasPuntoCambio
         ' Runs last so the change is worked out from the new amount due.
         CalcularVuelto()
     End Sub
+    Private Function IvaConDescuento(ByVal porDesc As Decimal) As Decimal
+        Dim total As Decimal = 0
+        For j As Integer = 0 To detVentasPunto.Rows.Count - 1
+            Dim g As Decimal = CDec(detVentasPunto.Rows(j)("Gravada"))
+            Dim piva As Decimal = CDec(detVentasPunto.Rows(j)("PorIva"))
+            If piva > 0 Then
+                Dim neto As Decimal = g - Math.Round(g * porDesc / 100, canDecimales)
+                total += neto * piva / If(CDec(TextBox11.Text) = 1, 100 + piva, 100)
+            End If
+        Next
+        Return Math.Round(total, 0)
+    End Function
     Private Sub TextBox9_Validated(sender As System.Object, e As System.EventArgs) Handles TextBox9.Validated
         Dim codPro As Long
         Dim Producto As DataSet
@@ -379,6 +391,7 @@ Partial Public Class VentasPuntoCambio
                     If precio < precioventalista Then
                         Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                         TxtMoneda4.TextoSQL(precioventalista)
+                        precio = precioventalista
                         TxtMoneda4.Focus()
                     End If
                 End If
