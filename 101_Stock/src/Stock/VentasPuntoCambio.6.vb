@@ -357,11 +357,15 @@ Partial Public Class VentasPuntoCambio
                             nomImpresora = dr("impresora")
                             TextBox4.Text = numero
                         Loop
-                    Catch
+                    Catch ex As Exception
+                        TextBox4.Text = ""
+                        Mensaje(ex.Message)
                     Finally
                         dr.Close()
                     End Try
-                Catch
+                Catch ex As Exception
+                    TextBox4.Text = ""
+                    Mensaje(ex.Message)
                 End Try
 
                 If TextBox4.Text = "" Then
