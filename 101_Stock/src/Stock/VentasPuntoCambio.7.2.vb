@@ -691,7 +691,7 @@ Partial Public Class VentasPuntoCambio
 
             End If
         Else
-            If Me.cmdGrabar.Text = "&Grabar" And Me.cmdGrabar.Text = "&GrabarMod." Then
+            If Me.cmdGrabar.Enabled And (Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod.") Then
                 If Me.detVentasPunto.Rows.Count > 0 Then
                     Call Mensaje("Solo puede definir antes de cargar el detalle...")
                     Exit Sub
@@ -710,7 +710,7 @@ Partial Public Class VentasPuntoCambio
             End If
 
         Else
-            If Me.cmdGrabar.Text = "&Grabar" And Me.cmdGrabar.Text = "&GrabarMod." Then
+            If Me.cmdGrabar.Enabled And (Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod.") Then
                 If Me.detVentasPunto.Rows.Count > 0 Then
                     Call Mensaje("Solo puede definir antes de cargar el detalle...")
                     Exit Sub
@@ -798,10 +798,12 @@ Partial Public Class VentasPuntoCambio
                     StockNegativo = dr("StockNegativo")
                 End While
             Catch
+                Throw
             Finally
                 dr.Close()
             End Try
-        Catch
+        Catch ex As Exception
+            Call Mensaje("No se pudo cargar la configuración: " & ex.Message)
         Finally
         End Try
     End Sub
