@@ -191,7 +191,7 @@ Partial Public Class VentasPuntoCambio
             If cmdGrabar.Enabled = True Then
                 Fila = 0
                 While Fila <= detVentasPunto.Rows.Count() - 1
-                    detVentasPunto.Rows(Fila).Item("Descuento") = Descuento
+                    detVentasPunto.Rows(Fila).Item("Descuento") = Math.Round((CDec(detVentasPunto.Rows(Fila).Item("Exenta")) + CDec(detVentasPunto.Rows(Fila).Item("Gravada"))) * CDec(TxtMoneda17.Text) / 100, canDecimales)
                     Dim aux1 As Decimal = 0
 
                     ' Both branches start with the same discounted price. Only taxed rows with
