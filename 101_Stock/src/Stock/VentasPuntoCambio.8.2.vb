@@ -109,6 +109,7 @@ Partial Public Class VentasPuntoCambio
 
                 End Try
             End If
+            Impfactura(nomImpresora)
         End If
 
         msg.Dispose()
@@ -192,7 +193,7 @@ Partial Public Class VentasPuntoCambio
         If buscar.DialogResult = DialogResult.OK Then
             Dim temp As parametros
             temp = buscar.ResultadoBusqueda
-            campo_clave_tablas1 = temp.CodBuscar
+            campo_clave_tablas = temp.CodBuscar
         End If
         buscar.Dispose()
 
@@ -234,6 +235,7 @@ Partial Public Class VentasPuntoCambio
         Dim i As Integer
         Dim sentFuncion As New Funcion.Funcion
         campo_clave_tablas1 = 0
+        campo_clave_tablas = 0
         CodigoBus = nombre_campo_codigo
         DescripcionBus = campo_para_busqueda
         NumCodigoBus = nombre_campo_numcodigo
@@ -244,8 +246,7 @@ Partial Public Class VentasPuntoCambio
         If buscar.DialogResult = DialogResult.OK Then
             Dim temp As parametros
             temp = buscar.ResultadoBusqueda
-            ' Campo_clave_tablas is not reset here, so a cancelled dialog leaves the previous key
-            ' in place for the caller.
+            ' Campo_clave_tablas is reset above, so a cancelled dialog leaves 0 for the caller.
             campo_clave_tablas = temp.CodBuscar
         End If
         buscar.Dispose()
@@ -304,6 +305,7 @@ Partial Public Class VentasPuntoCambio
                             ' Setting J to 5 makes the increment after this pass end the Do loop,
                             ' so later passes never run.
                             J = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i)("codtipocliente") = codofertatipo And detPrecio.Rows(i)("codmoneda") = TextBox6.Tag Then
@@ -312,6 +314,7 @@ Partial Public Class VentasPuntoCambio
                             precioventaant = txtPrecio.Text
 
                             J = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i)("codtipocliente") = codofertatipo And detPrecio.Rows(i)("codmoneda") = TextBox15.Tag Then
@@ -325,6 +328,7 @@ Partial Public Class VentasPuntoCambio
                             precioventaant = txtPrecio.Text
 
                             J = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i)("codtipocliente") = codofertatipo And detPrecio.Rows(i)("codmoneda") = TextBox16.Tag Then
@@ -334,6 +338,7 @@ Partial Public Class VentasPuntoCambio
                             precioventaant = txtPrecio.Text
 
                             J = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(i)("codtipocliente") = codofertatipo Then
@@ -374,7 +379,7 @@ Partial Public Class VentasPuntoCambio
             ' and description from the chosen key.
             If KeyAscii = 42 Then
                 KeyAscii = 0
-                buscar_tabla("SUCURSAL", "CODSUCURSAL", "NUMSUCURSAL", "DESSUCURSAL")
+                buscar_tabla("SUCURSAL", "DESSUCURSAL", "CODSUCURSAL", "NUMSUCURSAL")
                 TextBox17.Text = sentFuncion.Descripcion_Tabla("NUMSUCURSAL", "SUCURSAL", "CODSUCURSAL", Campo_clave_tablas, EmpCodigo)
                 Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", Campo_clave_tablas, EmpCodigo)
             End If
