@@ -159,8 +159,13 @@ Partial Public Class VentasPuntoCambio
             End If
             Panel1.BringToFront()
             Panel1.Visible = True
-            ' This call comes after both branches, so btAceptar ends up with focus either way.
-            btAceptar.Focus()
+            ' Focus is set again once the panel is visible, following the same branches.
+            If cuentacuota > 0 Then
+                btAceptar.Focus()
+            Else
+                NumericUpDown1.Focus()
+                NumericUpDown1.Select(0, 3)
+            End If
         End If
     End Sub
 
@@ -558,7 +563,7 @@ Partial Public Class VentasPuntoCambio
     ''' <summary>
     ''' Loads the sales settings for EmpCodigo. If several rows come back, the last one wins. A
     ''' conversion error stops the reading at that field, so later fields keep their previous
-    ''' values, and the error is discarded. The reader is closed in Finally.
+    ''' values, and the error message is shown. The reader is closed in Finally.
     ''' </summary>
     Sub CargarVentasPuntoConfig()
         Try
@@ -573,11 +578,12 @@ Partial Public Class VentasPuntoCambio
                     StockNegativo = dr("StockNegativo")
 
                 End While
-            Catch
-
+            Catch exLectura As Exception
+                Mensaje(exLectura.Message)
             Finally : dr.Close()
             End Try
-        Catch
+        Catch exConfig As Exception
+            Mensaje(exConfig.Message)
         End Try
     End Sub
 
@@ -683,6 +689,7 @@ Partial Public Class VentasPuntoCambio
                     Case 0
                         Mensaje("Seleccione un tipo de impresion")
                         RadioButton5.Focus()
+                        f.Dispose()
                         Exit Sub
 
                     Case 1
