@@ -140,8 +140,8 @@ Partial Public Class VentasPuntoCopia
             importeFormaCobro.Text = TxtMoneda28.Text
             importeIngresado -= Math.Round(CDbl(importeFormaCobro.Text) * CDbl(cotizacion1.Text) / CDbl(TxtMoneda1.Text), canDecimalesRedondeo)
             CalcularVuelto()
-            TxtMoneda27.Text = importeIngresado
-            TxtMoneda27.TextoSQL(TxtMoneda27.Text)
+            TxtMoneda25.Text = importeIngresado
+            TxtMoneda25.TextoSQL(TxtMoneda25.Text)
             Label37.Text = TxtMoneda27.Text
             Select Case TextBox23.Text
                 Case "CHE"
@@ -157,7 +157,7 @@ Partial Public Class VentasPuntoCopia
                     SeleccionaNotaCredito()
                     modificarNotaCredito = True
                 Case Else
-                    If TextBox23.Text.Trim.Substring(0, 2) = "NC" Then
+                    If TextBox23.Text.Trim.StartsWith("NC") Then
                         SeleccionaNotaCredito()
                         modificarNotaCredito = True
                     End If
@@ -324,6 +324,7 @@ Partial Public Class VentasPuntoCopia
                     End If
             End Select
         Catch ex As Exception
+            MsgBox(ex.ToString)
         End Try
     End Sub
     Private Sub CargarFormaCobro()
