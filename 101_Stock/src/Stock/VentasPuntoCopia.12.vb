@@ -59,7 +59,7 @@ Partial Public Class VentasPuntoCopia
                                 Case "NC2"
                                     AgregarNotaCredito()
                                 Case Else
-                                    If TextBox23.Text.Trim.Substring(0, 2) = "NC" Then
+                                    If TextBox23.Text.Trim.StartsWith("NC") Then
                                         AgregarNotaCredito()
                                     End If
                             End Select
@@ -604,12 +604,13 @@ Partial Public Class VentasPuntoCopia
                 vencimientotar = TextBox20.Text.Trim()
 
                 ' A card counts as a duplicate when type and number both match an existing row.
-                ' Unlike the cheque check, no row is skipped in edit mode.
+                ' As in the cheque check, the edited line is skipped in edit mode.
                 For i = 0 To dtTarjeta.Rows.Count - 1
-                    If codTarjeta = dtTarjeta.Rows(i)("CodTarjeta") Then
+                    If codTarjeta = dtTarjeta.Rows(i)("CodTarjeta") AndAlso (Not modificarTarjeta OrElse dtFormaCobro.Rows(lineaCobro).Item("Linea") <> dtTarjeta.Rows(i)("Linea")) Then
                         If Tarjeta = dtTarjeta.Rows(i)("Numero") Then
                             TabControl1.SelectedTab = TabPage4
                             Mensaje("Ya ha ingresado esta Tarjeta")
+                            aceptar = False
                             TextBox31.Focus()
                             Exit Sub
                         End If
