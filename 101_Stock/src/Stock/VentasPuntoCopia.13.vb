@@ -23,6 +23,8 @@ Partial Public Class VentasPuntoCopia
                 Do Until Not .Read
                     lineaCobro = .Item("CODFORMACOBRO")
                     NumNotaCredito = .Item("NUMNOTACREDITO")
+                    'Obtenemos el codigo del Comprobante.
+                    auxtipocomprobante = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox23.Text, EmpCodigo)
                     MakeDatasetNotaCredito()
                 Loop
 
@@ -64,9 +66,6 @@ Partial Public Class VentasPuntoCopia
     'Función para llenar con datos la tabla que maneja los datos del data grid
     Private Sub MakeDatasetNotaCredito()
 
-
-        'Obtenemos el codigo del Comprobante.
-        auxtipocomprobante = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox23.Text, EmpCodigo)
 
         'Si el dataGrid ya tiene la linea, se debe modificar los datos, 
         'caso contrario se debe cargar unalinea nueva.
@@ -213,6 +212,7 @@ Partial Public Class VentasPuntoCopia
                 Next
 
                 LimpiarNotaCredito()
+                auxtipocomprobante = codComprobante
                 MakeDatasetNotaCredito()
                 MakeStyleNotaCredito()
                 MostrarDataGridCaja()
@@ -341,8 +341,10 @@ Partial Public Class VentasPuntoCopia
             Else
                 aux = TxtMoneda1.Text
                 importeAuxiliar = diferencia * aux
-                aux = TxtMoneda30.Text
-                TxtMoneda28.Text = Math.Round(importeAuxiliar / aux, canDecimalesFormaCobro)
+                If IsNumeric(TxtMoneda30.Text) AndAlso CDec(TxtMoneda30.Text) <> 0 Then
+                    aux = TxtMoneda30.Text
+                    TxtMoneda28.Text = Math.Round(importeAuxiliar / aux, canDecimalesFormaCobro)
+                End If
             End If
 
             TxtMoneda28.TextoSQL(TxtMoneda28.Text)
