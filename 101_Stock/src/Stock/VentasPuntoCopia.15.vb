@@ -104,10 +104,10 @@ Partial Public Class VentasPuntoCopia
 	Private Sub TextBox31_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles TextBox31.Validating
 		If TextBox32.Text.Trim <> "ASO" Then
 			If TextBox31.Text.Trim <> "" Then
-				' Voucher numbers below 100000 are rejected unless TextBox32 is "ASO", and
-				' non-numeric text makes CLng throw. The field is cleared and refocused, with
+				' Voucher numbers below 100000, and non-numeric text, are rejected unless TextBox32
+				' is "ASO". The field is cleared and refocused, with
 				' e.Cancel left unset.
-				If CLng(TextBox31.Text.Trim) < 100000 Then
+				If Not IsNumeric(TextBox31.Text.Trim) OrElse CLng(TextBox31.Text.Trim) < 100000 Then
 					Mensaje("Voucher inválido")
 					TextBox31.Text = ""
 					TextBox31.Focus()
@@ -175,6 +175,7 @@ Partial Public Class VentasPuntoCopia
 								frm.ShowDialog()
 
 								If frm.DialogResult = Windows.Forms.DialogResult.Yes Then
+									frm.Dispose()
 
 									If tipoComprobante = 1 Then
 										Dim frmMotivo As New FacturacionElectronica.frmMotivoCancelacion(0)
@@ -182,6 +183,7 @@ Partial Public Class VentasPuntoCopia
 										If frmMotivo.DialogResult = Windows.Forms.DialogResult.Yes Then
 											Dim codMotivoSET As Short = CShort(frmMotivo.cbxMotivoSET.SelectedValue)
 											Dim motivoSET As String = frmMotivo.cbxMotivoSET.Text
+											frmMotivo.Dispose()
 											Dim CDC As String = sentFuncion.Descripcion_Tabla_SinEmpresa("CDC", "VENTASDE", "CODVENTA", TextBox1.Text)
 											' Substring(0, 3) throws if TextBox4 holds fewer than
 											' three characters.
