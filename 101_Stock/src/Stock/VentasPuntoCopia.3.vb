@@ -290,6 +290,7 @@ Partial Public Class VentasPuntoCopia
         End If
         If TxtMoneda4.Text = 0 Then
         End If
+        Dim editandoLinea As Boolean = (EstadoDetalle = 2)
         MakeDataSet()
         MakeDataStyle()
         Me.dgDetalle.DataSource = myDataSet.tables("detVentasPunto")
@@ -308,9 +309,11 @@ Partial Public Class VentasPuntoCopia
 
         Dim fila As Integer
         ' Places the current cell on the last row, which holds the line just added.
-        fila = detVentasPunto.Rows.Count - 1
-        Dim dtgConcepto As New DataGridCell(fila, 0)
-        dgDetalle.CurrentCell = dtgConcepto
+        If Not editandoLinea Then
+            fila = detVentasPunto.Rows.Count - 1
+            Dim dtgConcepto As New DataGridCell(fila, 0)
+            dgDetalle.CurrentCell = dtgConcepto
+        End If
 
         Call CalcularVuelto()
         cmdAceptaFormaCobro.Enabled = True
@@ -331,7 +334,7 @@ Partial Public Class VentasPuntoCopia
             ' fields are kept.
             txtFocus.Text = "agregarNuevoDetalle()"
             Call agregarDetalle()
-            Call TextBox9.Focus()
+            If txtFocus.Text <> "nolimpia" Then Call TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             Call agregarNuevoDetalle()
