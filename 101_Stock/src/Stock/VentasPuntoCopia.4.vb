@@ -115,6 +115,7 @@ Partial Public Class VentasPuntoCopia
                 oVentaDE.ProcesarDocumentoElectronicoSincrono(CodVenta, True) 'true = informar en caso de error
             End If
         End If
+        Return True
 
     End Function
 
