@@ -171,7 +171,7 @@ ISNULL(RTRIM(V.DESVENDEDOR), '') AS DESVENDEDOR, ISNULL(C.RUC, '') AS RUC, ISNUL
 ISNULL(RTRIM(C.DIRECCION), '') AS DIRECCION
 FROM CLIENTES C
 LEFT JOIN VENDEDOR V ON C.CODVENDEDOR = V.CODVENDEDOR
-WHERE C.NUMCLIENTE = '" + txtCliente.Text.Trim.Replace("'", "''") + "'"
+WHERE C.NUMCLIENTE = '" + txtCliente.Text.Trim.Replace("'", "''") + "' AND C.CODEMPRESA = " & Principal.EmpCodigo
 
                     dt = sentFuncion.CargarDataTable(sql)
                     Me.tipocliente = dt.Rows(0).Item("CODTIPOCLIENTE")
@@ -228,7 +228,7 @@ WHERE C.NUMCLIENTE = '" + txtCliente.Text.Trim.Replace("'", "''") + "'"
             CargarCliente()
         Else
             If ruc <> "" And ruc.LastIndexOf("-") > -1 And codIdentificacion <> 16 Then
-                DV = ruc.Substring(ruc.LastIndexOf("-") + 1, 1)
+                DV = Mid(ruc, ruc.LastIndexOf("-") + 2, 1)
                 digitoVerificador = FuncionFE.getDV(ruc.Substring(0, ruc.LastIndexOf("-")))
                 If DV <> digitoVerificador Then
                     Mensaje("El dígito verificador del RUC es incorrecto, favor verificar!")
