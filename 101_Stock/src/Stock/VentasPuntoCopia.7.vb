@@ -228,7 +228,7 @@ Partial Public Class VentasPuntoCopia
             porcDescuento = Math.Round(porcDescuento, canDecimales)
             If cmdGrabar.Enabled = True Then
                 For cantRecorrido = 0 To detVentasPunto.Rows.Count - 1
-                    detVentasPunto.Rows(cantRecorrido).Item("Descuento") = porcDescuento
+                    detVentasPunto.Rows(cantRecorrido).Item("Descuento") = Math.Round(((CDec(detVentasPunto.Rows(cantRecorrido).Item("Exenta")) + CDec(detVentasPunto.Rows(cantRecorrido).Item("Gravada"))) * CDec(TxtMoneda17.Text)) / 100, canDecimales)
                     Dim cantPrecioVenta As Decimal = 0
                     If detVentasPunto.Rows(cantRecorrido).Item("PorIva") = "0" Then
                         cantPrecioVenta = CDec(detVentasPunto.Rows(cantRecorrido).Item("PrecioVentaBruto")) - Math.Round((CDec(detVentasPunto.Rows(cantRecorrido).Item("PrecioVentaBruto")) * CDec(TxtMoneda17.Text)) / 100, canDecimales)
@@ -270,9 +270,12 @@ Partial Public Class VentasPuntoCopia
                 Dim TotalDescuentoIva As Decimal
                 TotalDescuentoIva = (tBruto * CDec(TxtMoneda17.Text)) / 100
                 TotalDescuentoIva = Math.Round(TotalDescuentoIva, canDecimales)
-                ' This rounds to whole units before the canDecimales rounding below. Example:
-                ' taxed 1100 at 10% gives a discount of 110, and (1100 - 110) / 11 = 90.
-                tIva = Math.Round((tBruto - TotalDescuentoIva) / 11, 0)
+                ' Each row's own rate applies to its taxed amount less the discount. Example:
+                ' taxed 1100 at 10% with a 10% discount gives (1100 - 110) * 10 / 100 = 99.
+                tIva = 0
+                For cantRecorrido = 0 To detVentasPunto.Rows.Count - 1
+                    tIva = tIva + ((CDec(detVentasPunto.Rows(cantRecorrido).Item("Gravada")) - Math.Round((CDec(detVentasPunto.Rows(cantRecorrido).Item("Gravada")) * CDec(TxtMoneda17.Text)) / 100, canDecimales)) * CDec(detVentasPunto.Rows(cantRecorrido).Item("PorIva"))) / 100
+                Next
                 tIva = Math.Round(tIva, canDecimales)
             End If
 
