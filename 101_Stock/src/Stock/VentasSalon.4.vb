@@ -423,7 +423,7 @@ Partial Public Class VentasSalon
                 Sucursal,
                 TextBox2.Tag,
         TextBox3.Tag,
-        TextBox3.Tag,
+        TextBox4.Tag,
         TextBox4.Text,
         Fecha1.FechaCadena,
         TxtMoneda1.TxtMonedaBase,
