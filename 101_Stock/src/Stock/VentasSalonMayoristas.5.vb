@@ -464,7 +464,7 @@ Partial Public Class VentasSalonMayoristas
                 ' Setting Value raises ValueChanged. That handler can call GeneraCuotas when
                 ' TextBox1 is empty and TxtMoneda12 holds text. TextBox22 is filled only after
                 ' this line, so that handler checks the date shown before. A value outside the
-                ' control's range throws and is swallowed by the Catch.
+                ' control's range throws and is reported by the Catch.
                 NumericUpDown1.Value = detCobranza.Rows.Count
                 TextBox22.Text = detCobranza.Rows(0).Item("VENCIMIENTO")
                 MakeTotalesCobranza()
@@ -492,6 +492,7 @@ Partial Public Class VentasSalonMayoristas
                 Me.btAceptar.Focus()
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
         End Try
 
