@@ -344,6 +344,7 @@ Partial Public Class VentasSalonMayoristas
         If TextBox8.Text = "" Then
             Mensaje("Ingrese un Tipo de Comprobante", WinPopup1)
             TextBox8.Focus()
+            e.Handled = True
             Exit Sub
         End If
         If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
