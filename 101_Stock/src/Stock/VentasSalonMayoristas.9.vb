@@ -308,10 +308,10 @@ Partial Public Class VentasSalonMayoristas
 
         Dim strDescProd As String = ""
 
-        ' The filter uses the next new line number, Count + 1, even when an existing line is
-        ' updated. While cmdGrabar is enabled the previous filter stays in place.
+        ' The filter uses the line being updated, or else the next new line number, Count + 1.
+        ' While cmdGrabar is enabled the previous filter stays in place.
         If Me.cmdGrabar.Enabled = False Then
-            dtEnvase.DefaultView.RowFilter = "Lin = " & detVentas.Rows.Count + 1 & " and CodProducto = " & TextBox9.Tag
+            dtEnvase.DefaultView.RowFilter = "Lin = " & IIf(EstadoDetalle = 2, Linea, detVentas.Rows.Count + 1) & " and CodProducto = " & TextBox9.Tag
         End If
 
         If dtEnvase.DefaultView.Count > 0 Then
