@@ -59,10 +59,10 @@ Partial Public Class VentasSucursal
                             txtPrecio.Text = detPrecio.Rows(fila).Item("precioventa")
                             precio_sugerido = CDec(txtPrecio.Text)
                             ' Setting prioridad to 5 ends the outer loop after this pass, since
-                            ' the increment below makes it 6. The rows left in this pass are still
-                            ' tested, now under the priority 5 rule, and a later match there
-                            ' replaces this price.
+                            ' the increment below makes it 6. The rows left in this pass are
+                            ' skipped, so this price is kept.
                             prioridad = 5
+                            Exit For
                         End If
 
                     Case 2
@@ -70,6 +70,7 @@ Partial Public Class VentasSucursal
                             txtPrecio.Text = detPrecio.Rows(fila).Item("precioventa")
                             precio_sugerido = CDec(txtPrecio.Text)
                             prioridad = 5
+                            Exit For
                         End If
 
                     Case 3
@@ -84,6 +85,7 @@ Partial Public Class VentasSucursal
                             txtPrecio.Text = sentFuncion.Ajuste((precio_aux_sugerido * ctacotizacion2_sugerido) / ctacotizacion1_sugerido, canDecimales)
                             precio_sugerido = CDec(txtPrecio.Text)
                             prioridad = 5
+                            Exit For
                         End If
 
                     Case 4
@@ -93,6 +95,7 @@ Partial Public Class VentasSucursal
                             txtPrecio.Text = sentFuncion.Ajuste((precio_aux_sugerido * ctacotizacion2_sugerido) / ctacotizacion1_sugerido, canDecimales)
                             precio_sugerido = CDec(txtPrecio.Text)
                             prioridad = 5
+                            Exit For
                         End If
 
                     Case 5
