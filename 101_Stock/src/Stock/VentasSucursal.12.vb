@@ -266,7 +266,7 @@ Partial Public Class VentasSucursal
                 If descuentolinea = 0 Then
                     If Val(CType(TxtMoneda29, TextBox).Text) > 2 Then
                         If Val(CType(TxtMoneda29, TextBox).Text) < 5 Then
-                            Dim Autorizar As New AccesoAutorizado
+                            Using Autorizar As New AccesoAutorizado
                             Autorizar.ShowDialog()
                             ' If the dialog does not come back with Tag True, or the user in
                             ' TextBox1.Tag lacks the AUTORIZAR option, the method refocuses and
@@ -283,6 +283,7 @@ Partial Public Class VentasSucursal
                                 TxtMoneda29.Focus()
                                 Exit Sub
                             End If
+                            End Using
 
                         Else
                             Mensaje("El porcentaje de descuento no puede superar el 4%")
@@ -323,7 +324,7 @@ Partial Public Class VentasSucursal
         Else
             ' TextBox13 is 1 when the payment condition is "002", and that lets a discount stand
             ' without a payment method.
-            If TextBox13.Text <> "1" Then
+            If TextBox13.Text <> "1" And CDbl(TxtMoneda29.Text) > 0 Then
                 MsgBox("Debe ingresar la forma de pago para poder otorgar descuento", MsgBoxStyle.Information, "Forma de Pago")
                 TextBox28.Focus()
             End If
@@ -545,7 +546,9 @@ Partial Public Class VentasSucursal
         ofrmMensaje.lblMensaje.Text = "Desea Reimprimir esta Factura"
         ofrmMensaje.ShowDialog()
         ofrmMensaje.cmdNo.Focus()
-        If ofrmMensaje.DialogResult = Windows.Forms.DialogResult.Yes Then
+        Dim respuesta As Windows.Forms.DialogResult = ofrmMensaje.DialogResult
+        ofrmMensaje.Dispose()
+        If respuesta = Windows.Forms.DialogResult.Yes Then
 
             TextBox3_Validated(Me, Nothing)
             ' The saved sale's voucher type decides the format. ELECTRONICO "1" prints through
