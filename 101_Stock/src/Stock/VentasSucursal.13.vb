@@ -13,6 +13,7 @@ Partial Public Class VentasSucursal
             'para impresora
             Dim codtipocomp As Long = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", "PED", EmpCodigo, "")
 
+            nomImpresora = ""
             If codtipocomp = 0 Then
                 Mensaje("Debe tener el tipo de comprobante PED - PEDIDO asignado a una impresora y para su máquina...")
             Else
@@ -20,17 +21,20 @@ Partial Public Class VentasSucursal
                     dr = sentdetpc.Ultimo(codtipocomp, IpMaquina, EmpCodigo, SucCodigo)
                     Try
                         ' If several rows come back, the last row's printer is kept. If none come
-                        ' back, nomImpresora keeps whatever value it already had.
+                        ' back, nomImpresora stays empty.
                         While dr.Read
                             nomImpresora = dr("impresora")
                         End While
                     Catch ex As Exception
+                        Throw
                     Finally
                         ' The reader is closed even when Read throws; errors from Ultimo and from
-                        ' reading are both swallowed.
+                        ' reading both reach the outer handler.
                         dr.Close()
                     End Try
                 Catch ex As Exception
+                    nomImpresora = ""
+                    Mensaje(ex.Message)
                 End Try
             End If
             If nomImpresora = "" Then
