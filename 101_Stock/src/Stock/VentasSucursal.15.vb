@@ -78,6 +78,8 @@ Partial Public Class VentasSucursal
                                 Else
                                     _asd = 0
                                 End If
+                            Else
+                                _asd = 0
                             End If
                         End If
                     End While
@@ -362,7 +364,8 @@ Partial Public Class VentasSucursal
                 Mensaje("El comprobante aun no esta con un estadO APROBADO, intente enviarlo una vez que este aprobado")
             End If
         Catch ex As Exception
-
+            cmdenviarmail.Enabled = True
+            Mensaje(ex.Message)
         End Try
     End Sub
 
@@ -404,6 +407,7 @@ Partial Public Class VentasSucursal
         Else
             ' A sale with no detail rows counts as not delivered, so the delivery note still
             ' opens.
+            dr.Close()
             todoentregado = False
         End If
 
