@@ -55,6 +55,7 @@ Partial Public Class VentasSucursal
                 If UnidadesComprometidas <= 0 Then
                     MsgBox("Este producto no tiene existencia en esta Sucursal...Verifique!!!")
                     TextBox9.Focus()
+                    dr.Close()
                     Exit Sub
                 Else
                     ' The typed quantity in TxtMoneda3 is checked against every row the reader
@@ -62,6 +63,7 @@ Partial Public Class VentasSucursal
                     If TxtMoneda3.Text > UnidadesComprometidas Then
                         MsgBox("Este producto no tiene suficiente existencia en esta Sucursal...Verifique!!!")
                         TextBox9.Focus()
+                        dr.Close()
                         Exit Sub
                     End If
                 End If
