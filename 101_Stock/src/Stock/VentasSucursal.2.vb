@@ -12,7 +12,7 @@ Partial Public Class VentasSucursal
             If TextBox1.Text.Length > 0 Then
 
                 Dim NumCap As Long
-                NumCap = Me.TextBox1.Text
+                NumCap = Val(Me.TextBox1.Text)
 
                 ' Each check exits at the first blocking condition, so this order decides which
                 ' message the user sees. Nothing is changed until all checks pass and the user
