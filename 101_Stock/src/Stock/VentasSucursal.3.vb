@@ -94,6 +94,7 @@ Namespace Stock
                 TxtMoneda29.ReadOnly = False
                 TxtMoneda17.ReadOnly = False
             End If
+            frev.Dispose()
 
             If TextBox28.Text <> "CHE" Then
                 If TextBox28.Text <> "EFE" Then
@@ -356,11 +357,13 @@ Namespace Stock
                         If estock <= 0 Then
                             MsgBox("Exiten productos que no tienen existencia en esta Sucursal... Verifique!!!")
                             TextBox9.Focus()
+                            dr.Close()
                             Exit Sub
                         Else
                             If detVentas.Rows(ii)("Cantidad") > estock Then
                                 MsgBox("Exiten productos que no tienen existencia en esta Sucursal... Verifique!!!")
                                 TextBox9.Focus()
+                                dr.Close()
                                 Exit Sub
                             End If
                         End If
