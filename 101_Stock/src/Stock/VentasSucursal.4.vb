@@ -81,7 +81,7 @@ Partial Public Class VentasSucursal
             ' ISNULL gives an empty printer name when this machine, branch and receipt type have
             ' no printer set.
             ImpresoraPuntoVenta = sentFuncion.Descripcion_Tabla("ISNULL(MAX(IMPRESORA),'')", "DETPC",
-                                            "[IP] = " & Principal.IpMaquina & " " &
+                                            "[IP] = '" & Replace(Principal.IpMaquina, "'", "''") & "' " &
                                             "AND CODSUCURSAL = " & Principal.SucCodigo & " " &
                                             "AND CODCOMPROBANTE", codreporte, Principal.EmpCodigo)
 
@@ -141,11 +141,13 @@ Partial Public Class VentasSucursal
                         TextBox9.Focus()
                         ' Exit For leaves the whole product loop, not just the reader loop, so
                         ' only the first short product is reported.
+                        dr.Close()
                         Exit For
                     End If
                     If detVentas.Rows(ii).Item("Cantidad") > existencia Then
                         MsgBox("Exiten productos que no tienem existencia en esta Sucursal...Verifique!!!")
                         TextBox9.Focus()
+                        dr.Close()
                         Exit For
                     End If
                 End If
