@@ -274,6 +274,7 @@ Partial Public Class VentasSucursal
         Else
             Me.cmdGrabar.Focus()
         End If
+        msg.Dispose()
     End Sub
 
     Private Sub cmdCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancelar.Click
