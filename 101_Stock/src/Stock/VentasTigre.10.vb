@@ -45,7 +45,7 @@ Partial Public Class VentasTigre
                         'VALIDAR , SI NO ESTA FUERA DE RANGO
                         If Not (CDbl(Me.numero) >= Val(Me.rango1) And CDbl(Me.numero) <= Val(Me.rango2)) Then
 
-                            Mensaje("Numero fuera del rango para el tipo de comprobante " & Me.numcompro & " en la Maquina " & Principal.IpMaquina2 & " !!!")
+                            Mensaje("Numero fuera del rango para el tipo de comprobante " & TextBox3.Text & " en la Maquina " & Principal.IpMaquina2 & " !!!")
                             TextBox3.Tag = 0
                             TextBox3.Text = ""
                             Label20.Text = ""
