@@ -245,7 +245,7 @@ Partial Public Class VentasTigre
                         num2 = ns.Substring(0, ns.LastIndexOf("-"))
 
                         If (ns.LastIndexOf("-") + 1) < Len(ns.Trim) Then
-                            dvr2 = ns.Substring(ns.LastIndexOf("-") + 1, 1)
+                            dvr2 = ns.Substring(ns.LastIndexOf("-") + 1)
                             dv2 = sentFuncion.getDV(num2)
                             If dv2 <> dvr2 Then
                                 MsgBox("El digito verificador ingresado es incorrecto")
@@ -646,6 +646,7 @@ Partial Public Class VentasTigre
             ' In VB a Nothing string equals "", so an unset printer also stops here.
             If nomImpresora = "" Then
                 Mensaje("No ha seleccionado una impresora")
+                UC.Dispose()
                 Exit Sub
             Else
                 traerDatosEmpresa()
