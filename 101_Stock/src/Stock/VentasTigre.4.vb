@@ -87,11 +87,11 @@ Partial Public Class VentasTigre
             End If
             ' A value of 1 in TextBox11 means the entered price already includes VAT, so the net
             ' is divided by porest. For example, 1100 with a porest of 1.1 gives 1000.
-            If TextBox11.Text = 1 Then
+            If TextBox11.Text = 1 AndAlso porest <> 0 Then
                 'CON IVA INCLUIDO
                 precioNeto = System.Math.Round(precioNeto / porest, canDecimales)
                 'CON IVA INCLUIDO
-                precioNeto = sentFuncion.Ajuste(precioNeto / porest, canDecimales)
+                precioNeto = sentFuncion.Ajuste(precioNeto, canDecimales)
             End If
             ' VAT is charged on the discounted net per unit times quantity, not on the gravada
             ' amount. For example, qty 2, net 1000 and rate 10 give 200.
@@ -256,7 +256,7 @@ Partial Public Class VentasTigre
                 precioNeto = dPVB - ((dPVB * porDesc) / 100)
 
             End If
-            If TextBox11.Text = 1 Then
+            If TextBox11.Text = 1 AndAlso porest <> 0 Then
                 'CON IVA INCLUIDO
                 precioNeto = (dPVB - ((dPVB * porDesc) / 100)) / porest
             End If
