@@ -232,7 +232,7 @@ Partial Public Class VentasTigre
             End If
 
             UsuarioVenta = 0
-            Dim f As New AccesoAutorizado
+            Using f As New AccesoAutorizado
             f.ShowDialog()
 
             If f.Tag = True Then
@@ -281,6 +281,7 @@ Partial Public Class VentasTigre
             Else
                 MsgBox("Acceso Denegado... Usted no puede grabar este comprobante!!!", MsgBoxStyle.Critical, "Control de Acceso") : Exit Sub
             End If
+            End Using
             CheckBox1.Enabled = True
             GroupBox2.Enabled = True
             GroupBox7.Enabled = True
