@@ -663,7 +663,7 @@ Partial Public Class VentasTipoIngreso
             dtDetalle.Rows(dgDetalle.CurrentRowIndex)("NUMCENTRO") = numCentro
 
         Else
-            i = dtDetalle.Rows.Count + 1
+            Dim i As Integer = dtDetalle.Rows.Count + 1
 
             newRow1 = dtDetalle.NewRow
 
@@ -845,7 +845,7 @@ Partial Public Class VentasTipoIngreso
             Exit Sub
         End If
 
-        If Val(txtConta1.Tag) = 1 Then
+        If Val(txtConta1.Tag) = 0 Then
             Dim MensajeAviso As String = "Ingrese una Cuenta"
             Mensaje(MensajeAviso, WinPopup1)
             txtConta1.Focus()
@@ -1065,7 +1065,9 @@ Partial Public Class VentasTipoIngreso
 
     Private Sub LinkLabel1_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles LinkLabel1.Enter
 
-        AgregarDetalle()
+        If Control.MouseButtons = MouseButtons.None Then
+            AgregarDetalle()
+        End If
 
     End Sub
 
