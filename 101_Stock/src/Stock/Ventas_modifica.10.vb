@@ -301,7 +301,7 @@ Partial Public Class Ventas_modifica
             ' displayed totals change.
             If Me.cmdGrabar.Enabled = True Then
                 For a = 0 To detVentas.Rows.Count - 1
-                    detVentas.Rows(a).Item("Descuento") = Totdesc
+                    detVentas.Rows(a).Item("Descuento") = Math.Round((CDec(detVentas.Rows(a).Item("Exenta")) + CDec(detVentas.Rows(a).Item("Gravada"))) * CDec(Me.TxtMoneda17.Text) / 100, canDecimales)
                     Dim precioNeto As Decimal
                     precioNeto = 0
                     If detVentas.Rows(a).Item("PorIva") = "0" Then
