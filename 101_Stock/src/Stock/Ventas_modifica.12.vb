@@ -382,7 +382,7 @@ Partial Public Class Ventas_modifica
             End If
             ' The phone number is looked up from whatever Tag holds after the search, including
             ' the earlier one.
-            NROCEL = funcion.Descripcion_Tabla("CODVENDEDOR", "VENDEDOR", "NROCELULAR", CStr(TextBox7.Tag), EmpCodigo)
+            NROCEL = funcion.Descripcion_Tabla("NROCELULAR", "VENDEDOR", "CODVENDEDOR", CStr(TextBox7.Tag), EmpCodigo)
             e.Handled = True
         End If
         If key = 0 Then
