@@ -72,11 +72,13 @@ Namespace Stock
                         While dr.Read
                             cant = dr.Item("cantidad")
                             If cant = 0 And STOCKNEGATIVO = 0 Then
+                                dr.Close()
                                 Mensajes("Este producto no tiene existencia en esta Sucursal...Verifique!!!")
                                 TextBox9.Focus()
                                 Exit Sub
                             End If
                             If TxtMoneda3.Text > cant And STOCKNEGATIVO = 0 Then
+                                dr.Close()
                                 Mensajes("Este producto no tiene sufuciciente existencia en esta Sucursal...Verifique!!!")
                                 TextBox9.Focus()
                                 Exit Sub
