@@ -345,8 +345,8 @@ Partial Public Class Ventas_modifica
 
                 Call CalcularVuelto()
 
-                TxtMoneda27.Text = importeIngresado
-                TxtMoneda27.TextoSQL(TxtMoneda27.Text)
+                TxtMoneda25.Text = importeIngresado
+                TxtMoneda25.TextoSQL(TxtMoneda25.Text)
                 Label37.Text = TxtMoneda27.Text
                 ' The first three characters of the form of payment decide which detail tab is
                 ' loaded for editing; any other prefix loads no detail.
@@ -484,10 +484,10 @@ Partial Public Class Ventas_modifica
         TxtMoneda27.Text = vuelto
         TxtMoneda27.TextoSQL(TxtMoneda27.Text)
         Label37.Text = TxtMoneda27.Text
-        ' A non-negative vuelto means the payments cover the total, so nothing is left owing. For
+        ' A non-positive diferencia means the payments cover the total, so nothing is left owing. For
         ' example, with a total of 1000 and 1200 entered, vuelto is 200 and diferencia drops from
         ' -200 to 0. With 800 entered, vuelto is -200 and diferencia stays at 200.
-        If vuelto >= 0 Then
+        If diferencia <= 0 Then
             diferencia = 0
         End If
     End Sub
