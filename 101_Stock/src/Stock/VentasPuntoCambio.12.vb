@@ -255,6 +255,7 @@ Partial Public Class VentasPuntoCambio
                     If Tarjeta = dtTarjeta.Rows(i).Item("Numero") Then
                         TabControl1.SelectedTab = TabPage4
                         Mensaje("Ya ha ingresado esta Tarjeta")
+                        aceptar = False
                         TextBox31.Focus()
                         Exit Sub
                     End If
