@@ -26,7 +26,7 @@ Partial Public Class VentasPuntoCambio
         f.ShowDialog()
         If f.DialogResult = Windows.Forms.DialogResult.OK Then
             Dim ResultadoBusqueda As parametros = f.ResultadoBusqueda
-            campo_clave_tablas1 = ResultadoBusqueda.CodBuscar
+            campo_clave_tablas = ResultadoBusqueda.CodBuscar
         End If
         f.Dispose()
     End Sub
