@@ -72,6 +72,7 @@ Partial Public Class VentasPuntoCambio
         Dim f As New BuscarCodigo()
         Dim fun As New Funcion.Funcion()
         campo_clave_tablas1 = 0
+        campo_clave_tablas = 0
         CodigoBus = nombre_campo_codigo
         DescripcionBus = campo_para_busqueda
         NumCodigoBus = nombre_campo_numcodigo
@@ -81,8 +82,7 @@ Partial Public Class VentasPuntoCambio
         f.ShowDialog()
         If f.DialogResult = Windows.Forms.DialogResult.OK Then
             Dim ResultadoBusqueda As parametros = f.ResultadoBusqueda
-            ' campo_clave_tablas is only written on OK, so after a cancel it keeps whatever value
-            ' it had before.
+            ' campo_clave_tablas is only written on OK, so after a cancel it stays 0.
             campo_clave_tablas = ResultadoBusqueda.CodBuscar
         End If
         f.Dispose()
