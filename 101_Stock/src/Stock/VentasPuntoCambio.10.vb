@@ -516,9 +516,8 @@ Partial Public Class VentasPuntoCambio
                     Call SeleccionaNotaCredito()
                     modificarNotaCredito = True
                 Case Else
-                    ' Any other type starting with "NC" is also treated as a credit note. A type
-                    ' shorter than two characters throws here and lands in the Catch.
-                    If TextBox23.Text.Trim.Substring(0, 2) = "NC" Then
+                    ' Any other type starting with "NC" is also treated as a credit note.
+                    If TextBox23.Text.Trim.StartsWith("NC") Then
                         Call SeleccionaNotaCredito()
                         modificarNotaCredito = True
                     End If
