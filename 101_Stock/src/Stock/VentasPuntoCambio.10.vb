@@ -502,8 +502,8 @@ Partial Public Class VentasPuntoCambio
             ' 7000 / 1 removes 350000.
             importeIngresado = importeIngresado - Math.Round((CDbl(importeFormaCobro.Text) * CDbl(cotizacion1.Text) / CDbl(TxtMoneda1.Text)), canDecimalesRedondeo)
             CalcularVuelto()
-            TxtMoneda27.Text = importeIngresado
-            TxtMoneda27.TextoSQL(TxtMoneda27.Text)
+            TxtMoneda25.Text = importeIngresado
+            TxtMoneda25.TextoSQL(TxtMoneda25.Text)
             Label37.Text = TxtMoneda27.Text
             Select Case TextBox23.Text
                 Case Is = "CHE"
