@@ -224,6 +224,12 @@ Partial Public Class VentasPuntoCambio
                 Dim cantI As Decimal
                 Dim precioI As Decimal
                 Dim mermaI As Decimal
+                If TxtMoneda3.Text.Length = 0 Then
+                    TxtMoneda3.Text = 0
+                End If
+                If TxtMoneda4.Text.Length = 0 Then
+                    TxtMoneda4.Text = 0
+                End If
                 cantI = TxtMoneda3.Text
                 precioI = TxtMoneda4.Text
                 mermaI = TxtMoneda32.Text
