@@ -295,8 +295,10 @@ Partial Public Class VentasPuntoCambio
     Private Sub textfocus2_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles textfocus2.GotFocus
         If textfocus2.Text = "linea" Then
             agregarNuevaCuota()
-            textfocus2.Text = "agregarcuotas()"
-            textfocus2.Focus()
+            If TxtMoneda13.Text.Length <> 0 And TextBox25.Text.Length <> 0 Then
+                textfocus2.Text = "agregarcuotas()"
+                textfocus2.Focus()
+            End If
         End If
         ' This second test also sees the text set just above, so one Enter in the due date both
         ' stores the instalment and clears the entry fields for the next one.
