@@ -34,8 +34,10 @@ Partial Public Class VentasPuntoCambio
             Else
                 aux = TxtMoneda1.Text
                 importeAuxiliar = diferencia * aux
-                aux = TxtMoneda30.Text
-                TxtMoneda28.Text = Math.Round(importeAuxiliar / aux, canDecimalesFormaCobro)
+                If IsNumeric(TxtMoneda30.Text) AndAlso CDbl(TxtMoneda30.Text) <> 0 Then
+                    aux = TxtMoneda30.Text
+                    TxtMoneda28.Text = Math.Round(importeAuxiliar / aux, canDecimalesFormaCobro)
+                End If
             End If
             TxtMoneda28.TextoSQL(TxtMoneda28.Text)
         End If
