@@ -575,8 +575,8 @@ Partial Public Class VentasPuntoCambio
                         Importe = cantidad * Precio * porc / 100
                         Importe = Math.Round(Importe, canDecimales)
                         detVentasPunto.Rows(i)("Descuento") = Importe
-                        ' The net price is the gross price minus the row discount.
-                        detVentasPunto.Rows(i)("precioventaneto") = detVentasPunto.Rows(i)("precioventabruto") - Importe
+                        ' The net price is the gross price minus one unit's discount.
+                        detVentasPunto.Rows(i)("precioventaneto") = detVentasPunto.Rows(i)("precioventabruto") - Math.Round(Precio * porc / 100, canDecimales)
                         MakeTotales()
                     Next
                 End If
