@@ -57,8 +57,8 @@ Partial Public Class VentasPuntoCambio
             importeIngresado = importeIngresado - System.Math.Round(CDbl(importeFormaCobro.Text) * CDbl(cotizacion1.Text) / CDbl(TxtMoneda1.Text), canDecimalesRedondeo)
             CalcularVuelto()
 
-            TxtMoneda27.Text = CStr(importeIngresado)
-            TxtMoneda27.TextoSQL(TxtMoneda27.Text)
+            TxtMoneda25.Text = CStr(importeIngresado)
+            TxtMoneda25.TextoSQL(TxtMoneda25.Text)
             Label37.Text = TxtMoneda27.Text
 
             Select Case TextBox23.Text
