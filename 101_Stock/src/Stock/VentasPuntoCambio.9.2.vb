@@ -76,7 +76,7 @@ Partial Public Class VentasPuntoCambio
                     modificarNotaCredito = True
                 Case Else
                     ' Any other code starting with NC is handled as a credit note.
-                    If TextBox23.Text.Trim.Substring(0, 2) = "NC" Then
+                    If TextBox23.Text.Trim.StartsWith("NC") Then
                         SeleccionaNotaCredito()
                         modificarNotaCredito = True
                     End If
@@ -497,7 +497,7 @@ Partial Public Class VentasPuntoCambio
             Case "NC2"
                 AgregarNotaCredito()
             Case Else
-                If TextBox23.Text.Trim.Substring(0, 2) = "NC" Then
+                If TextBox23.Text.Trim.StartsWith("NC") Then
                     AgregarNotaCredito()
                 End If
         End Select
@@ -565,7 +565,7 @@ Partial Public Class VentasPuntoCambio
                     Case "NC2"
                         EliminaNotaCredito()
                     Case Else
-                        If codForCobro.Substring(0, 2) = "NC" Then
+                        If codForCobro.StartsWith("NC") Then
                             EliminaNotaCredito()
                         End If
                 End Select
