@@ -341,9 +341,10 @@ Partial Public Class VentasPuntoCambio
         If Me.txtFocus.Text = "linea" Then
             ' The text is changed before agregarDetalle runs, so the next check also fires and
             ' clears the fields afterwards. If agregarDetalle rejects a zero quantity, it sets the
-            ' text to "nolimpia", the next check does not match, and the entered values stay.
+            ' text to "nolimpia", the entered values stay and focus stays on the quantity.
             Me.txtFocus.Text = "agregarNuevoDetalle()"
             Call agregarDetalle()
+            If Me.txtFocus.Text = "nolimpia" Then Exit Sub
             Me.TextBox9.Focus()
         End If
 
