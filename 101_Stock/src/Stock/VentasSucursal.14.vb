@@ -252,6 +252,7 @@ Partial Public Class VentasSucursal
         End If
         generaremision = 0
         truere.Dispose()
+        frmMens.Dispose()
 
 
     End Sub
@@ -294,8 +295,21 @@ Partial Public Class VentasSucursal
         Dim puedeHacerDescuento As Boolean
         porcen = CDec(TxtMoneda17.Text)
         puedeHacerDescuento = True
-        ' An offer product ("OFE") stops the loop when the percentage is positive. Rows before it
-        ' already carry the new discount.
+        ' An offer product ("OFE") with a positive percentage sets the discount to 0 for every
+        ' row.
+        For desc = 0 To detVentas.Rows.Count - 1
+            codprodu = detVentas.Rows(desc).Item("codproducto")
+            codconsigna = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codprodu, EmpCodigo, "")
+            If porcen > 0 And sentFuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", codconsigna, EmpCodigo) = "OFE" Then
+                puedeHacerDescuento = False
+                Exit For
+            End If
+        Next
+        If Not puedeHacerDescuento Then
+            Mensaje("No podra conceder descuento con productos en oferta")
+            TxtMoneda17.TextoSQL(0)
+            porcen = 0
+        End If
         For desc = 0 To detVentas.Rows.Count - 1
             codprodu = detVentas.Rows(desc).Item("codproducto")
             codconsigna = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codprodu, EmpCodigo, "")
