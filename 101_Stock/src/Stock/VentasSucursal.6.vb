@@ -76,6 +76,7 @@ Partial Public Class VentasSucursal
         End Select
     End Sub
     Private Sub TextBox2_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.Validated
+        Dim avisoCondicion As Boolean = False
         If Me.cmdGrabar.Enabled Then
             TextBox2.Text = TextBox2.Text.ToUpper
             Me.Label19.Text = ""
@@ -111,10 +112,12 @@ Partial Public Class VentasSucursal
                     If bloqueado = 1 And Label43.Text = "CREDITO" Then
                         MsgBox("Este cliente no puede facturar credito", vbInformation, "Cliente bloqueado")
                         TextBox24.Focus()
+                        avisoCondicion = True
                     End If
                     If clientecredito = 0 And Label43.Text = "CREDITO" Then
                         MsgBox("Este cliente no es cliente a credito", vbInformation, "Cliente a credito")
                         TextBox24.Focus()
+                        avisoCondicion = True
                     End If
 
                     If TextBox2.Text <> "001" Then
@@ -194,10 +197,12 @@ Partial Public Class VentasSucursal
         Me.TxtMoneda32.Text = SaldoCtaCte
         TxtMoneda32.TextoSQL(Me.TxtMoneda32.Text)
         Dim v3 As New frmMensaje
-        RadioButton2.Checked = True
-        TextBox24.Text = "002"
-        TextBox24_Validated(Nothing, Nothing)
-        TextBox7.Focus()
+        If Me.cmdGrabar.Enabled Then
+            RadioButton2.Checked = True
+            TextBox24.Text = "002"
+            TextBox24_Validated(Nothing, Nothing)
+            If Not avisoCondicion Then TextBox7.Focus()
+        End If
     End Sub
     Private Sub TextBox3_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox3.Validated
         Dim salida As String
