@@ -491,7 +491,7 @@ Partial Public Class Ventas_modifica
             TextBox9.Focus()
         End If
 
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
         If txtFocus.Text = "nomeborreslacantidad40porfavor" Then
