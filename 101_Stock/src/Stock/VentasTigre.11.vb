@@ -447,8 +447,8 @@ Partial Public Class VentasTigre
                                 End If
                             End If
                         End While
-                        dr.Close()
                     End If
+                    dr.Close()
 
                     ' Line amounts are only worked out while cmdGrabar is enabled.
                     If cmdGrabar.Enabled = True Then
