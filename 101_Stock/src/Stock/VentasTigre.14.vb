@@ -27,11 +27,11 @@ Partial Public Class VentasTigre
         ' and the comma becomes the decimal point, so "7.250,50" becomes "7250.50".
         tipocambio = tipocambio.Replace(".", "")
         tipocambio = tipocambio.Replace(",", ".")
-        ' The rate is a divisor in the price query, so an exact "0" is sent as 1.
-        If tipocambio = "0" Then
+        tipocambio = NumeroSQL(tipocambio)
+        ' The rate is a divisor in the price query, so a zero rate is sent as 1.
+        If Val(tipocambio) = 0 Then
             tipocambio = "1"
         End If
-        tipocambio = NumeroSQL(tipocambio)
         ' Tax percent comes from TxtMoneda19 when Principal.CALCIVA is 0, otherwise from
         ' TxtMoneda22, and is normalised the same way as the rate.
         If Principal.CALCIVA = 0 Then
