@@ -255,6 +255,7 @@ Partial Public Class VentasTigre
                 TextBox3.Tag = 0
                 TextBox3.Text = ""
                 TextBox3.Focus()
+                Exit Sub
             End If
             Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, EmpCodigo, True)
             If TextBox3.Text = "CON" Or TextBox3.Text = "CO1" Or TextBox3.Text = "BCO" Or TextBox3.Text = "CO01" Or TextBox3.Text = "BCON" Then
