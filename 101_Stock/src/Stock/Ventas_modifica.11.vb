@@ -302,7 +302,7 @@ Partial Public Class Ventas_modifica
             myRow = detCobranza.NewRow()
             myRow("Lin") = LineaCobranza
             detCobranza.Rows.Add(myRow)
-            Me.detCobranza.Rows(LineaCobranza - 1)("Cuota") = Me.TxtMoneda16.Text
+            Me.detCobranza.Rows(LineaCobranza - 1)("Cuota") = IIf(Me.TxtMoneda16.Text = "", LineaCobranza, Me.TxtMoneda16.Text)
             Me.detCobranza.Rows(LineaCobranza - 1)("Importe") = Me.TxtMoneda13.Text
             Me.detCobranza.Rows(LineaCobranza - 1)("Vencimiento") = Me.TextBox25.Text
         End If
