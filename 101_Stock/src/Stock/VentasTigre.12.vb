@@ -120,7 +120,7 @@ Partial Public Class VentasTigre
             drNewRow = detCobranza.NewRow
             drNewRow.Item("Lin") = nuevalinea
             detCobranza.Rows.Add(drNewRow)
-            detCobranza.Rows(nuevalinea - 1)("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(nuevalinea - 1)("Cuota") = IIf(TxtMoneda16.Text = "", nuevalinea, TxtMoneda16.Text)
             detCobranza.Rows(nuevalinea - 1)("Importe") = TxtMoneda13.Text
             detCobranza.Rows(nuevalinea - 1)("Vencimiento") = TextBox25.Text
         End If
