@@ -569,20 +569,21 @@ Partial Public Class VentasSalon
     ''' <summary>
     ''' txtFocus.Text is used as a state flag, not as user input. "linea" is rewritten to
     ''' "agregarNuevoDetalle()", so the second If also matches. In that one focus event,
-    ''' agregarDetalle runs and then agregarNuevoDetalle. "nolimpiar" only moves focus back to the
+    ''' agregarDetalle runs and then agregarNuevoDetalle, unless it refused the line. "nolimpia" moves focus back to the
     ''' product code.
     ''' </summary>
     Private Sub txtFocus_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtFocus.GotFocus
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text <> "agregarNuevoDetalle()" Then Exit Sub
             TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
     End Sub
