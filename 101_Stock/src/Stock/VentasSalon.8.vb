@@ -241,7 +241,7 @@ Partial Public Class VentasSalon
                         MsgBox("Para ingresar un Descuento necesita autorización del Administrador",
                                MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "Venta")
                     If r1 = MsgBoxResult.Ok Then
-                        Dim FormDescuento As New AccesoAdministrador
+                        Using FormDescuento As New AccesoAdministrador
                         FormDescuento.ShowDialog()
                         If FormDescuento.NivelDevuelto = 1 Then
                             Mensaje("Descuento concedido", WinPopup1)
@@ -251,6 +251,7 @@ Partial Public Class VentasSalon
                             TextBox9.Focus()
                             Exit Sub
                         End If
+                        End Using
                     Else
                         Mensaje("Descuento cancelado", WinPopup1)
                         LimpiarDetalle()
