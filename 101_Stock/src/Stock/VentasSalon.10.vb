@@ -207,6 +207,7 @@ Partial Public Class VentasSalon
 
 
         Catch ex As Exception
+            MsgBox(ex.ToString)
 
         Finally
             MakeDataStyleCobranza()
