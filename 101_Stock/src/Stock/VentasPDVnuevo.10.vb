@@ -370,7 +370,7 @@ Partial Public Class VentasPDVnuevo
                 NumericUpDown1.Select(0, 1)
             End If
             ' Defaults for a new plan: one instalment every 30 days.
-            If NumericUpDown1.Value = 0 Then
+            If NumericUpDown1.Value = 0 And cuentacuota = 0 Then
                 NumericUpDown1.Value = 1
                 TextBox26.Text = 30
             End If
