@@ -141,6 +141,7 @@ Partial Public Class VentasPDVnuevo
     Private Function ValidarCantidad(ByVal codProducto As Long, ByVal codSucursal As Long, ByVal cantidad As Decimal) As Decimal
         dr = Me.sentVentas.Producto_Sucursal(codProducto, codSucursal)
         If dr.HasRows = False Then
+            dr.Close()
             ValidarCantidad = 0
         Else
             dr.Read()
