@@ -86,20 +86,6 @@ Partial Public Class VentasPDVnuevo
         Else
             Me.TxtMoneda29.Enabled = False
         End If
-        ' At this point RadioButton1 still holds the state left by the previously shown invoice.
-        ' It is set from the instalment count only at the end of this method.
-        If RadioButton1.Checked = True Then
-            Dim nropago As String = funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & CLng(Val(Me.TextBox1.Text)) & "----", "", EmpCodigo)
-            ' A receipt number above zero loads that receipt's payment lines. Otherwise the
-            ' payment area is only cleared.
-            If nropago > 0 Then
-                limpiarFormaCobro()
-                CargarFormaDeCobro(nropago)
-            Else
-                limpiarFormaCobro()
-            End If
-
-        End If
         ' The bindings are removed right after the load, so the controls keep the loaded values as
         ' plain text. Edits made after this point are not written back to dsMoverVentas.
         LimpiarDatabinds()
@@ -128,6 +114,19 @@ Partial Public Class VentasPDVnuevo
         Else
             Me.RadioButton1.Checked = True
             Me.RadioButton2.Checked = False
+        End If
+        ' At this point RadioButton1 holds the state set from the instalment count of this invoice.
+        If RadioButton1.Checked = True Then
+            Dim nropago As String = funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & CLng(Val(Me.TextBox1.Text)) & "----", "", EmpCodigo)
+            ' A receipt number above zero loads that receipt's payment lines. Otherwise the
+            ' payment area is only cleared.
+            If nropago > 0 Then
+                limpiarFormaCobro()
+                CargarFormaDeCobro(nropago)
+            Else
+                limpiarFormaCobro()
+            End If
+
         End If
         IvaPredeterminado()
         saldocliente()
