@@ -124,7 +124,7 @@ Partial Public Class VentasPuntoCopia
                     Case "NC2"
                         EliminaNotaCredito()
                     Case Else
-                        If FormaCobro.Substring(0, 2) = "NC" Then EliminaNotaCredito()
+                        If FormaCobro.StartsWith("NC") Then EliminaNotaCredito()
                 End Select
                 Me.dtFormaCobro.Rows(lineaCobro).Delete()
                 ' The received total is rebuilt from every row still in dtFormaCobro instead of
