@@ -208,7 +208,7 @@ Partial Public Class VentasPuntoCopia
     Private Sub TextBox23_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox23.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox28.Focus()
+                TxtMoneda28.Focus()
             Case Keys.Down
                 TextBox24.Focus()
         End Select
@@ -385,9 +385,9 @@ Partial Public Class VentasPuntoCopia
                         des = ((cant * pre2) * d) / 100
                         des = Math.Round(des, canDecimales)
                         detVentasPunto.Rows(i).Item("Descuento") = des
-                        ' The net price takes off the discount for the whole line, not a per-unit
-                        ' share.
-                        detVentasPunto.Rows(i).Item("precioventaneto") = detVentasPunto.Rows(i).Item("precioventabruto") - des
+                        ' The net price takes off the per-unit share of the discount, not the
+                        ' discount for the whole line.
+                        detVentasPunto.Rows(i).Item("precioventaneto") = detVentasPunto.Rows(i).Item("precioventabruto") - Math.Round((pre2 * d) / 100, canDecimales)
                         MakeTotales()
                     Next
                 End If
