@@ -289,6 +289,7 @@ Partial Public Class VentasPuntoCopia
                             If precio < Me.precioventalista Then
                                 Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                                 Me.TxtMoneda4.Text = Me.precioventalista
+                                precio = Me.precioventalista
                                 Me.TxtMoneda4.Focus()
                             End If
 
