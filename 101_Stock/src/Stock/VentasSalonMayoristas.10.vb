@@ -234,6 +234,7 @@ Partial Public Class VentasSalonMayoristas
 
                 If detVentas.Rows.Count = 0 Then
                     TextBox6.Enabled = True
+                    TextBox6.ReadOnly = False
                 Else
                     TextBox6.Enabled = False
                 End If
@@ -278,6 +279,7 @@ Partial Public Class VentasSalonMayoristas
 
 
         Catch ex As Exception
+            MsgBox(ex.ToString)
 
         Finally
             MakeDataStyleCobranza()
