@@ -267,6 +267,8 @@ Siguiente0:
             reporte.PrintOptions.ApplyPageMargins(mm)
         End If
         reporte.PrintToPrinter(1, False, 0, 0)
+        reporte.Close()
+        reporte.Dispose()
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
