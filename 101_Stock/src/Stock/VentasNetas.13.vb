@@ -86,6 +86,7 @@ Partial Public Class VentasNetas
         If cantidad <= 0 Then
             Mensaje("Verifique la cantidad debe ser mayor a 0 ")
             TxtMoneda3.Focus()
+            dr.Close()
             Exit Sub
         End If
 
@@ -130,8 +131,8 @@ Partial Public Class VentasNetas
                     End If
                 End If
             End While
-            dr.Close()
         End If
+        dr.Close()
     End Sub
 
 
