@@ -245,6 +245,7 @@ Partial Public Class VentasNetas
                     Dim costo As Decimal
                     Dim costomasiva As Decimal
                     Dim Ofe As Boolean = True
+                    Dim previo As DataTable = detVentas.Copy()
 
                     For i As Integer = 0 To detVentas.Rows.Count - 1
                         codigoproducto = detVentas.Rows(i)("codproducto")
@@ -305,6 +306,7 @@ Partial Public Class VentasNetas
 
                                 TxtMoneda4.Text = ""
                                 TextBox9.Focus()
+                                RestaurarDescuento(previo)
                                 Exit Sub
                             End If
                         End If
@@ -312,6 +314,7 @@ Partial Public Class VentasNetas
                         MakeTotales()
                     Next
                     If Ofe = False Then
+                        RestaurarDescuento(previo)
                         Mensaje("No puede otorgar descuentos, hay productos en oferta")
                         porcen = 0
                         TxtMoneda17.Text = ""
@@ -324,6 +327,15 @@ Partial Public Class VentasNetas
 
             End If
         End If
+    End Sub
+
+    Private Sub RestaurarDescuento(ByVal previo As DataTable)
+        For Each col As String In New String() {"PorDesc", "Descuento", "precioventaneto", "gravadabruta", "precioventanetoiva", "iva"}
+            For k As Integer = 0 To detVentas.Rows.Count - 1
+                detVentas.Rows(k)(col) = previo.Rows(k)(col)
+            Next
+        Next
+        MakeTotales()
     End Sub
 
     Private Sub cmdBuscar_Click(sender As Object, e As EventArgs) Handles cmdBuscar.Click
