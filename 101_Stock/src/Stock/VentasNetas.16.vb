@@ -336,8 +336,8 @@ Partial Public Class VentasNetas
                     TextBox26.Text = ""
                     TextBox26.Focus()
                 Else
-                    ' The description is looked up by NUMOBRA and company only, not by client.
-                    Label48.Text = sentFuncion.Descripcion_Tabla("DESOBRA", "OBRA", "NUMOBRA", TextBox26.Text, EmpCodigo, True)
+                    ' The description is looked up by the job site code found above.
+                    Label48.Text = sentFuncion.Descripcion_Tabla("DESOBRA", "OBRA", "CODOBRA", TextBox26.Tag, EmpCodigo, True)
                 End If
             End If
         End If
