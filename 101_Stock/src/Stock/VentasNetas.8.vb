@@ -248,12 +248,13 @@ Partial Public Class VentasNetas
     Private Sub TextBox3_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox3.Validated
         Mensaje(sentFuncion.validacion_codigo_tabla_dependiente(cmdGrabar, TextBox3, Label20, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", EmpCodigo))
         If TextBox3.Text <> "" Then
-            ' Any other code clears the field, but the method carries on with the empty text.
-            If TextBox3.Text <> "CON" And TextBox3.Text <> "CRE" And TextBox3.Text <> "CO01" And TextBox3.Text <> "CR01" And TextBox3.Text <> "CO1" And TextBox3.Text <> "BCO" And TextBox3.Text <> "CR1" And TextBox3.Text <> "BCON" And TextBox3.Text <> "BCRE" Then
+            ' Any other code clears the field and leaves the method.
+            If TextBox3.Text <> "CON" And TextBox3.Text <> "CRE" And TextBox3.Text <> "CO01" And TextBox3.Text <> "CR01" And TextBox3.Text <> "CO1" And TextBox3.Text <> "BCO" And TextBox3.Text <> "CR1" And TextBox3.Text <> "BCON" And TextBox3.Text <> "BCRE" And TextBox3.Text <> "BCR" Then
                 Mensaje("Solo puede ingresar los tipos de comprobante CON o CRE !!!")
                 TextBox3.Tag = 0
                 TextBox3.Text = ""
                 TextBox3.Focus()
+                Exit Sub
             End If
             Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, EmpCodigo, True)
             ' Cash types set TextBox13 to 0 and credit types set it to 1. CON/CO01/CRE/CR01 share
