@@ -41,7 +41,7 @@ Partial Public Class VentasOrdenes
                 TxtMoneda3.TextoSQL(pexistencia)
                 TextBox9.Focus()
 
-                Exit Sub
+                cantidad = pexistencia
             End If
 
             plista = CDec(TxtMoneda4.Text)
