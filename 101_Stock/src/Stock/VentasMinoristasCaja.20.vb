@@ -84,7 +84,11 @@ Partial Public Class VentasMinoristasCaja
         If ValorNumSucursalPertenece = "0" Then
             ValorNumSucursalPertenece = codSucursalPertenece
         End If
-        RecorrerDir(Principal.DirOrigen, ValorNumSucursalPertenece)
+        Try
+            RecorrerDir(Principal.DirOrigen, ValorNumSucursalPertenece)
+        Catch ex As System.Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Ha ocurrido un error al intentar leer los archivos!")
+        End Try
         CodTicket = 0
         Try
             If CheckBox3.Checked = True Then
