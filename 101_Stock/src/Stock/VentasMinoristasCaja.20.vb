@@ -205,6 +205,7 @@ Partial Public Class VentasMinoristasCaja
                             Unidad = Principal.funcion.Descripcion_Tabla("UNIDAD", "PRODUCTOS", "CODIGOORIGINAL", CodProducto, Principal.EmpCodigo)
                             Pesable = Principal.funcion.Descripcion_Tabla("PESABLE", "PRODUCTOS", "CODIGOORIGINAL",
                                                       CodProducto, Principal.EmpCodigo)
+                            CantidadStr = ""
                             If Pesable = 1 Then
                                 CantidadStr = Mid(LineaValue, 6, 4) & "." & Mid(LineaValue, 10, 2)
                             Else
