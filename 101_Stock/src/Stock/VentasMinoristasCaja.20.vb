@@ -249,6 +249,8 @@ Partial Public Class VentasMinoristasCaja
                     End If
                 Catch ex As System.Exception
                     MsgBox(ex.Message, MsgBoxStyle.Critical, "Ha ocurrido un error al intentar leer los archivos!")
+                Finally
+                    If Reader IsNot Nothing Then Reader.Close()
                 End Try
             Catch ex As System.Exception
                 MsgBox(ex.Message, MsgBoxStyle.Critical, "Ha ocurrido un error al intentar leer los archivos!")
