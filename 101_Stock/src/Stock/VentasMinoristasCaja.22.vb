@@ -375,6 +375,10 @@ Partial Public Class VentasMinoristasCaja
         Dim txtNumFact As String
         Dim respuestaConsulta As ReEnvio_ReConsulta
         textoNumVenta = sentFuncion.Descripcion_Tabla("NUMVENTA", "VENTAS", "CODVENTA", numventa, EmpCodigo)
+        If String.IsNullOrEmpty(textoNumVenta) OrElse textoNumVenta = "0" Then
+            Mensaje("Seleccione una venta", WinPopup1)
+            Exit Sub
+        End If
         nrosucursal = textoNumVenta
         txtNumVenta = textoNumVenta.Substring(0, 3)
         txtNumSucursal = nrosucursal.Substring(3, 3)
