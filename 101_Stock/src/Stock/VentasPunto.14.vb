@@ -435,7 +435,7 @@ Partial Public Class VentasPunto
         For i = 0 To dtNotaCredito.Rows.Count - 1
 
 
-            If NumNotaCredito = dtNotaCredito.Rows(i).Item("Numero") Then
+            If NumNotaCredito = dtNotaCredito.Rows(i).Item("Numero") AndAlso Not (modificarNotaCredito AndAlso dtNotaCredito.Rows(i).Item("Linea") = dtFormaCobro.Rows(lineaCobro).Item("Linea")) Then
 
                 TabControl1.SelectedTab = TabPage5
                 Mensaje("Ya ha ingresado este Número")
