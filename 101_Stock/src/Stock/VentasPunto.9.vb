@@ -390,6 +390,7 @@ Partial Public Class VentasPunto
                             If precio < Me.precioventalista Then
                                 Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                                 TxtMoneda4.Text = precioventalista
+                                precio = precioventalista
                                 TxtMoneda4.Focus()
                             End If
                         End If
