@@ -67,7 +67,7 @@ Partial Public Class VentasPunto
             If Me.cmdGrabar.Enabled = True Then
                 Dim i As Integer
                 For i = 0 To detVentasPunto.Rows.Count - 1
-                    detVentasPunto.Rows(i)("Descuento") = descuentoTotal
+                    detVentasPunto.Rows(i)("Descuento") = Math.Round(((CDec(detVentasPunto.Rows(i).Item("Exenta")) + CDec(detVentasPunto.Rows(i).Item("Gravada"))) * CDec(TxtMoneda17.Text)) / 100, canDecimales)
                     Dim PrecioNeto As Decimal = 0
                     If detVentasPunto.Rows(i).Item("PorIva") = "0" Then
                         PrecioNeto = CDec(detVentasPunto.Rows(i).Item("PrecioVentaBruto")) - Math.Round((CDec(detVentasPunto.Rows(i).Item("PrecioVentaBruto")) * CDec(TxtMoneda17.Text)) / 100, canDecimales)
