@@ -47,7 +47,10 @@ Partial Public Class VentasPunto
         ' before the second If, so the same call also clears the entry fields for the next
         ' instalment.
         If textfocus2.Text = "linea" Then
-            agregarNuevaCuota()
+            If Not agregarNuevaCuota() Then
+                textfocus2.Text = ""
+                Exit Sub
+            End If
             textfocus2.Text = "agregarcuotas()"
             textfocus2.Focus()
         End If
@@ -166,6 +169,7 @@ Partial Public Class VentasPunto
         MakeDataStyleCobranza()
         DgCuotas.DataSource = myDataSet2.tables("detCobranza")
         MakeTotalesCobranza()
+        Return True
     End Function
 
     Private Function GeneraCuotas()
