@@ -271,6 +271,7 @@ Partial Public Class VentasPunto
                             Mensaje("Seleccione un tipo de impresion")
                             RadioButton5.Focus()
                             ' Leaving here also skips the delivery note step below.
+                            frmMsj.Dispose()
                             Exit Sub
                         Case 1
                             Dim _EmpLogo = "+"
@@ -383,7 +384,7 @@ WHERE R.CODVENTA = " & _codVenta
 
         pp = pp & "\" & nombrereport & ".rpt"
 
-        Dim ReportFacturaTicketCopias As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+        Dim ReportFacturaTicketCopias As CrystalDecisions.CrystalReports.Engine.ReportDocument
 
         _Dimension = _Dimension & "\DsBalance.xsd"
         ReportFacturaTicketCopias = New ImpFacturaElectronica_
