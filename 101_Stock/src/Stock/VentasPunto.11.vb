@@ -530,7 +530,7 @@ WHERE R.CODVENTA = " & _codVenta
         buscar.ShowDialog()
         If buscar.DialogResult = Windows.Forms.DialogResult.OK Then
             Dim resultado As parametros = buscar.ResultadoBusqueda
-            campo_clave_tablas1 = resultado.CodBuscar
+            campo_clave_tablas = resultado.CodBuscar
         End If
 
         buscar.Dispose()
