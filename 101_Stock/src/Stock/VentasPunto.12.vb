@@ -117,7 +117,7 @@ Partial Public Class VentasPunto
 
                             cotizacion1 = TxtMoneda1.Text
                             cotizacion2 = TxtMoneda24.Text
-                            txtPrecio.Text = ((precioNormal * cotizacion2) / cotizacion1)
+                            txtPrecio.Text = Math.Round((precioNormal * cotizacion2) / cotizacion1, canDecimales)
 
                             precio = txtPrecio.Text
                             cantprioridad = 5
