@@ -586,6 +586,7 @@ Partial Public Class VentasPunto
 
         Catch ex As Exception
             lineaCobro = x
+            modificarFormaCobro = False
             MsgBox(ex.ToString)
         Finally
             ' Focus returns to the payment code box whether the click succeeded or failed.
