@@ -504,6 +504,7 @@ Partial Public Class VentasPunto
                 End If
             End If
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub ImprimirTicketCambio(ByVal nomImpresora As String)
