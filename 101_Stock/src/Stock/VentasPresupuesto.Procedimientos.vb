@@ -70,7 +70,7 @@ Partial Public Class VentasPresupuesto
             TextBox9.Focus()
         ElseIf Val(TxtMoneda3.TxtMonedaBase) <= 0 Then
             Mensaje("Ingrese la cantidad", WinPopup1)
-            txtFocus.Text = "nolimpia"
+            txtFocus.Text = "nolimpiar"
             TxtMoneda3.Focus()
         Else
             MakeDataSet()
