@@ -550,10 +550,8 @@ Partial Public Class VentasPunto
             importeIngresado = importeIngresado - Math.Round(CDbl(importeFormaCobro.Text) * CDbl(cotizacion1.Text) / CDbl(TxtMoneda1.Text), canDecimalesRedondeo)
 
             CalcularVuelto()
-            ' Overwrites the change that CalcularVuelto just put in TxtMoneda27 with
-            ' importeIngresado.
-            TxtMoneda27.Text = importeIngresado
-            TxtMoneda27.TextoSQL(TxtMoneda27.Text)
+            TxtMoneda25.Text = importeIngresado
+            TxtMoneda25.TextoSQL(TxtMoneda25.Text)
             Label37.Text = TxtMoneda27.Text
 
             Select Case TextBox23.Text
