@@ -571,9 +571,8 @@ Partial Public Class VentasPunto
 
                 Case Else
 
-                    ' Any other code starting with "NC" is treated as a credit note. A code
-                    ' shorter than two characters throws here and is handled by the Catch.
-                    If TextBox23.Text.Trim.Substring(0, 2) = "NC" Then
+                    ' Any other code starting with "NC" is treated as a credit note.
+                    If TextBox23.Text.Trim.StartsWith("NC", StringComparison.Ordinal) Then
                         SeleccionaNotaCredito()
                         modificarNotaCredito = True
                     End If
