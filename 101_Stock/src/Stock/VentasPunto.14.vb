@@ -197,6 +197,7 @@ Partial Public Class VentasPunto
 
                     TabControl1.SelectedTab = TabPage4
                     Mensaje("Ya ha ingresado esta Tarjeta")
+                    aceptar = False
                     TextBox31.Focus()
 
                     Exit Sub
@@ -439,6 +440,7 @@ Partial Public Class VentasPunto
 
                 TabControl1.SelectedTab = TabPage5
                 Mensaje("Ya ha ingresado este Número")
+                aceptar = False
                 TextBox33.Focus()
 
                 Exit Sub
