@@ -203,9 +203,10 @@ Partial Public Class VentasPuntoCopia
                 'Verificamos que no esta repetido
                 Dim i As Integer
                 For i = 0 To dtNotaCredito.Rows.Count - 1
-                    If NumNotaCredito = dtNotaCredito.Rows(i)("Numero") Then
+                    If NumNotaCredito = dtNotaCredito.Rows(i)("Numero") AndAlso (Not modificarNotaCredito OrElse dtFormaCobro.Rows(lineaCobro).Item("Linea") <> dtNotaCredito.Rows(i)("Linea")) Then
                         TabControl1.SelectedTab = TabPage5
                         Mensaje("Ya ha ingresado este Número")
+                        aceptar = False
                         TextBox33.Focus()
                         Exit Sub
                     End If
