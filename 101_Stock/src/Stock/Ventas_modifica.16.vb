@@ -13,8 +13,7 @@ Partial Public Class Ventas_modifica
         If TextBox32.Text.Trim = "" Then
             TabControl1.SelectedTab = TabPage4
             Mensajes("Ingrese un Tipo de Tarjeta")
-            ' Missing fields clear aceptar; the duplicate branch below returns without touching
-            ' it.
+            ' Missing fields and the duplicate branch below clear aceptar.
             aceptar = False
             TextBox32.Focus()
             Return
@@ -35,10 +34,11 @@ Partial Public Class Ventas_modifica
         ' A duplicate needs both the same card type and the same number; the same number under
         ' another type is accepted.
         For i = 0 To dtTarjeta.Rows.Count - 1
-            If codTarjeta = dtTarjeta.Rows(i)("CodTarjeta") Then
+            If codTarjeta = dtTarjeta.Rows(i)("CodTarjeta") AndAlso (Not modificarTarjeta OrElse dtFormaCobro.Rows(lineaCobro)("Linea") <> dtTarjeta.Rows(i)("Linea")) Then
                 If Tarjeta = dtTarjeta.Rows(i)("Numero") Then
                     TabControl1.SelectedTab = TabPage4
                     Mensajes("Ya ha ingresado esta Tarjeta")
+                    aceptar = False
                     TextBox31.Focus()
                     Return
                 End If
@@ -193,9 +193,10 @@ Partial Public Class Ventas_modifica
         For i = 0 To dtNotaCredito.Rows.Count - 1
             ' This only checks the notes already entered on this form. The database check is in
             ' TextBox33_Validated.
-            If NumNotaCredito = dtNotaCredito.Rows(i)("Numero") Then
+            If NumNotaCredito = dtNotaCredito.Rows(i)("Numero") AndAlso (Not modificarNotaCredito OrElse dtFormaCobro.Rows(lineaCobro)("Linea") <> dtNotaCredito.Rows(i)("Linea")) Then
                 TabControl1.SelectedTab = TabPage5
                 Mensajes("Ya ha ingresado este Número")
+                aceptar = False
                 TextBox33.Focus()
                 Return
             End If
