@@ -607,7 +607,7 @@ Partial Public Class VentasCaja
         Tarjeta = TextBox32.Text.Trim
         ' A card counts as a duplicate when both type code and number match an existing row.
         For i = 0 To dtTarjeta.Rows.Count - 1
-            If codTarjeta = dtTarjeta.Rows(i).Item("CodTarjeta") Then
+            If codTarjeta = dtTarjeta.Rows(i).Item("CodTarjeta") AndAlso (Not modificarTarjeta OrElse dtFormaCobro.Rows(lineaCobro).Item("Linea") <> dtTarjeta.Rows(i).Item("Linea")) Then
                 If Tarjeta = dtTarjeta.Rows(i).Item("Numero") Then
                     TabControl1.SelectedTab = TabPage4
                     Mensaje("Ya ha ingresado esta Tarjeta")
