@@ -104,9 +104,10 @@ Partial Public Class VentasCaja
         ''''validacion para verificar si el numero no esta duplicado en el dataGrid
         Dim I As Integer
         For I = 0 To dtNotaCredito.Rows.Count - 1
-            If NumNotaCredito = dtNotaCredito.Rows(I)("Numero") Then
+            If NumNotaCredito = dtNotaCredito.Rows(I)("Numero") AndAlso (Not modificarNotaCredito OrElse dtFormaCobro.Rows(lineaCobro)("Linea") <> dtNotaCredito.Rows(I)("Linea")) Then
                 TabControl1.SelectedTab = TabPage5
                 Mensaje("Ya ha ingresado este Número")
+                aceptar = False
                 TextBox34.Focus()
                 Exit Sub
             End If
