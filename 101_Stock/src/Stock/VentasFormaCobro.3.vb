@@ -143,9 +143,10 @@ Partial Public Class VentasFormaCobro
             For j = 0 To dtNotaCredito.Rows.Count - 1
                 ' A number already used on another payment line is refused. Re-entering the same
                 ' number on the line being edited is allowed.
-                If Me.NumNotaCredito = dtNotaCredito.Rows(j).Item("Numero") And detFormaCobro.Rows(Me.lineaCobro).Item("LINEA") <> dtNotaCredito.Rows(j).Item("LINEA") Then
+                If Me.NumNotaCredito = dtNotaCredito.Rows(j).Item("Numero") AndAlso (Not modificarNotaCredito OrElse detFormaCobro.Rows(Me.lineaCobro).Item("LINEA") <> dtNotaCredito.Rows(j).Item("LINEA")) Then
                     TabControl1.SelectedTab = TabPage5
                     Mensaje("Ya ha ingresado este Número", Me.WinPopup1)
+                    Me.aceptar = False
                     TextBox33.Focus()
                     Exit Sub
                 End If
