@@ -293,7 +293,7 @@ Partial Public Class VentasPuntoCopia
                 Dim auxLimite As Decimal = TxtMoneda1.Text
                 Dim auxVentaIngresada As Decimal = (TxtMoneda12.Text * auxLimite)
                 Dim auxCreditoUtilizar As Decimal = 0
-                If auxCreditoUtilizar < auxVentaIngresada Then
+                If auxCreditoUtilizar > auxVentaIngresada Then
                     MessageBox.Show("Este cliente supera su límite de crédito definido!!" & vbCrLf & "Consulte con el Administrador.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                     Exit Sub
                 End If
