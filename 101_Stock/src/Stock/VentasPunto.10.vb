@@ -99,7 +99,7 @@ Partial Public Class VentasPunto
             renglon = detCobranza.NewRow()
             renglon("Lin") = (temp1)
             detCobranza.Rows.Add(renglon)
-            detCobranza.Rows(temp1 - 1).Item("cuota") = TxtMoneda16.Text
+            detCobranza.Rows(temp1 - 1).Item("cuota") = IIf(TxtMoneda16.Text = "", temp1, TxtMoneda16.Text)
             detCobranza.Rows(temp1 - 1).Item("importe") = TxtMoneda13.Text
             detCobranza.Rows(temp1 - 1).Item("vencimiento") = TextBox25.Text
         End If
