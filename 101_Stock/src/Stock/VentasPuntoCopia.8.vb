@@ -459,7 +459,7 @@ Partial Public Class VentasPuntoCopia
             Mydr = detCobranza.NewRow
             Mydr("Lin") = i
             detCobranza.Rows.Add(Mydr)
-            detCobranza.Rows(i - 1)("Cuota") = Me.TxtMoneda16.Text
+            detCobranza.Rows(i - 1)("Cuota") = IIf(Me.TxtMoneda16.Text = "", i, Me.TxtMoneda16.Text)
             detCobranza.Rows(i - 1)("Importe") = Me.TxtMoneda13.Text
             detCobranza.Rows(i - 1)("Vencimiento") = Me.TextBox25.Text
 
