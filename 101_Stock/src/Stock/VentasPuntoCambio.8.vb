@@ -342,7 +342,7 @@ Partial Public Class VentasPuntoCambio
             rowNew = detCobranza.NewRow()
             rowNew("Lin") = Specimen
             detCobranza.Rows.Add(rowNew)
-            detCobranza.Rows(Specimen - 1)("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(Specimen - 1)("Cuota") = IIf(TxtMoneda16.Text = "", Specimen, TxtMoneda16.Text)
             detCobranza.Rows(Specimen - 1)("Importe") = TxtMoneda13.Text
             detCobranza.Rows(Specimen - 1)("Vencimiento") = TextBox25.Text
         End If
