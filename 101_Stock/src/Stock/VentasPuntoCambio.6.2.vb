@@ -488,7 +488,7 @@ Partial Public Class VentasPuntoCambio
             detr = detCobranza.NewRow()
             detr("Lin") = CType(numberOfRows, Int64)
             detCobranza.Rows.Add(detr)
-            detCobranza.Rows(numberOfRows - 1)("Cuota") = CType(TxtMoneda16.Text, Int64)
+            detCobranza.Rows(numberOfRows - 1)("Cuota") = If(TxtMoneda16.Text = "", numberOfRows, CType(TxtMoneda16.Text, Int64))
             detCobranza.Rows(numberOfRows - 1)("Importe") = TxtMoneda13.Text
             detCobranza.Rows(numberOfRows - 1)("Vencimiento") = CType(TextBox25.Text, String)
 
