@@ -36,7 +36,7 @@ Namespace Stock
 
                 detCobranza.Rows.Add(custRow)
 
-                detCobranza.Rows(li - 1).Item("Cuota") = TxtMoneda16.Text
+                detCobranza.Rows(li - 1).Item("Cuota") = IIf(TxtMoneda16.Text = "", li, TxtMoneda16.Text)
                 detCobranza.Rows(li - 1).Item("Importe") = TxtMoneda13.Text
                 detCobranza.Rows(li - 1).Item("Vencimiento") = TextBox25.Text
 
