@@ -511,7 +511,7 @@ Partial Public Class VentasNetas
             fila = detCobranza.NewRow()
             fila("Lin") = contador
             detCobranza.Rows.Add(fila)
-            detCobranza.Rows(contador - 1)("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(contador - 1)("Cuota") = IIf(TxtMoneda16.Text = "", contador, TxtMoneda16.Text)
             detCobranza.Rows(contador - 1)("Importe") = TxtMoneda13.Text
             detCobranza.Rows(contador - 1)("Vencimiento") = TextBox25.Text
         End If
