@@ -26,7 +26,7 @@ Partial Public Class VentasPDVnuevo
             row2 = detCobranza.NewRow
             row2("Lin") = n_LinCob
             detCobranza.Rows.Add(row2)
-            detCobranza.Rows(n_LinCob - 1)("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(n_LinCob - 1)("Cuota") = IIf(TxtMoneda16.Text = "", n_LinCob, TxtMoneda16.Text)
             detCobranza.Rows(n_LinCob - 1)("Importe") = TxtMoneda13.Text
             detCobranza.Rows(n_LinCob - 1)("Vencimiento") = TextBox25.Text
         End If
