@@ -297,7 +297,7 @@ Partial Public Class VentasSalon
             dataRow1 = detCobranza.NewRow()
             dataRow1.Item("Lin") = NumFilas
             detCobranza.Rows.Add(dataRow1)
-            detCobranza.Rows(NumFilas - 1).Item("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(NumFilas - 1).Item("Cuota") = IIf(TxtMoneda16.Text = "", NumFilas, TxtMoneda16.Text)
             detCobranza.Rows(NumFilas - 1).Item("Vencimiento") = TextBox25.Text
             detCobranza.Rows(NumFilas - 1).Item("Importe") = TxtMoneda13.Text
 
