@@ -382,7 +382,7 @@ Partial Public Class VentasSalonMayoristas
             ' cantidadDatosEnDetVentas - 1 indexes the new row.
             dr2.Item("Lin") = cantidadDatosEnDetVentas
             detCobranza.Rows.Add(dr2)
-            detCobranza.Rows(cantidadDatosEnDetVentas - 1).Item("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(cantidadDatosEnDetVentas - 1).Item("Cuota") = IIf(TxtMoneda16.Text = "", cantidadDatosEnDetVentas, TxtMoneda16.Text)
             detCobranza.Rows(cantidadDatosEnDetVentas - 1).Item("Vencimiento") = TextBox25.Text
             detCobranza.Rows(cantidadDatosEnDetVentas - 1).Item("Importe") = TxtMoneda13.Text
         End If
