@@ -424,7 +424,7 @@ Partial Public Class VentasOrdenes
             detCobranza.Rows.Add(oRow)
 
 
-            detCobranza.Rows(Lin - 1)("Cuota") = Me.TxtMoneda16.Text
+            detCobranza.Rows(Lin - 1)("Cuota") = IIf(Me.TxtMoneda16.Text = "", Lin, Me.TxtMoneda16.Text)
             detCobranza.Rows(Lin - 1)("Vencimiento") = Me.TextBox25.Text
             detCobranza.Rows(Lin - 1)("Importe") = Me.TxtMoneda13.Text
 
