@@ -447,7 +447,7 @@ Partial Public Class VentasMinoristasCaja
             newrow = detCobranza.NewRow
             newrow("Lin") = oldr
             detCobranza.Rows.Add(newrow)
-            detCobranza.Rows(oldr - 1)("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(oldr - 1)("Cuota") = IIf(TxtMoneda16.Text = "", oldr, TxtMoneda16.Text)
             detCobranza.Rows(oldr - 1)("Vencimiento") = TextBox25.Text
             detCobranza.Rows(oldr - 1)("Importe") = TxtMoneda13.Text
         End If
