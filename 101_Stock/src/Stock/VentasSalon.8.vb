@@ -320,6 +320,7 @@ Partial Public Class VentasSalon
 
         If CDate(TextBox25.Text) < Fecha1.FechaDate Then
             Mensaje("La Fecha de Vencimiento debe ser mayor a la Fecha de la Factura", WinPopup1)
+            TextBox25.Text = ""
             TextBox25.Focus()
         Else
         End If
