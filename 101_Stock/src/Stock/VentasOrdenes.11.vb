@@ -181,6 +181,7 @@ Partial Public Class VentasOrdenes
         End If
         If CDate(TextBox25.Text) < Fecha1.FechaDate Then
             Mensaje("La Fecha de Vencimiento debe ser mayor a la Fecha de la Factura", WinPopup1)
+            TextBox25.Text = ""
             TextBox25.Focus()
             Exit Sub
         End If
