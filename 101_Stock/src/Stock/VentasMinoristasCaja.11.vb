@@ -232,6 +232,7 @@ Partial Public Class VentasMinoristasCaja
 
         If CDate(TextBox25.Text) < Fecha1.FechaDate Then
             Mensaje("La Fecha de Vencimiento debe ser mayor a la Fecha de la Factura", WinPopup1)
+            TextBox25.Text = ""
             TextBox25.Focus()
         End If
     End Sub
