@@ -337,6 +337,7 @@ Partial Public Class VentasPunto
         If CargaLinea = True Then
             txtFocus.Text = "agregarNuevoDetalle()"
             Call agregarDetalle()
+            If txtFocus.Text = "nolimpiar" Then Exit Sub
             TextBox9.Focus()
         End If
         Dim agrega As Boolean = txtFocus.Text = "agregarNuevoDetalle()"
