@@ -334,13 +334,14 @@ Partial Public Class VentasPuntoCopia
             ' fields are kept.
             txtFocus.Text = "agregarNuevoDetalle()"
             Call agregarDetalle()
-            If txtFocus.Text <> "nolimpia" Then Call TextBox9.Focus()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
+            Call TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             Call agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
     End Sub
