@@ -74,19 +74,20 @@ Partial Public Class VentasSucursal
 
     ''' <summary>
     ''' txtFocus carries a command in its text and runs it when it gets the focus: "linea" adds the line and
-    ''' starts the next one, "agregarNuevoDetalle()" starts a new line, "nolimpiar" goes back to the product.
+    ''' starts the next one, "agregarNuevoDetalle()" starts a new line, "nolimpia" goes back to the product.
     ''' </summary>
     Private Sub txtFocus_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFocus.GotFocus
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then TextBox9.Focus()
+        If txtFocus.Text = "nolimpia" Then TextBox9.Focus()
     End Sub
 
     ''' <summary>
