@@ -478,6 +478,7 @@ Partial Public Class VentasNetas
             ' typed values stay.
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
 
@@ -486,7 +487,7 @@ Partial Public Class VentasNetas
             TextBox9.Focus()
         End If
 
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
 
