@@ -589,6 +589,7 @@ Partial Public Class VentasSalonMayoristas
 		If txtFocus.Text = "linea" Then
 			txtFocus.Text = "agregarNuevoDetalle()"
 			agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
 		End If
 		' A "linea" value runs both agregarDetalle and agregarNuevoDetalle in one call, because
@@ -599,7 +600,7 @@ Partial Public Class VentasSalonMayoristas
             TextBox9.Focus()
 
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
 
