@@ -38,6 +38,7 @@ Partial Public Class VentasOrdenes
             'agregar nueva fila
             Me.txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If Me.txtFocus.Text = "nolimpia" Then Exit Sub
             Me.TextBox9.Focus()
         End If
         ' Not an Else branch on purpose: it must still see the text the first block has just set.
@@ -45,7 +46,7 @@ Partial Public Class VentasOrdenes
             agregarNuevoDetalle()
             Me.TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             Me.TextBox9.Focus()
         End If
     End Sub
