@@ -78,6 +78,7 @@ Partial Public Class VentasMinoristasCaja
             ' the next empty line in this same call.
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
 
             ' Prices are unified before MakeTotales so that the totals reflect the shared price.
             ' TextBox9.Tag is passed as the product code.
@@ -118,7 +119,7 @@ Partial Public Class VentasMinoristasCaja
             TextBox9.Focus()
         End If
 
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
 
             TextBox9.Focus()
 
