@@ -484,6 +484,7 @@ Partial Public Class Ventas_modifica
             ' handler also matches. One focus event therefore saves the line and starts a new one.
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
