@@ -40,6 +40,7 @@ Partial Public Class VentasPresupuesto
         If txtFocus.Text = "linea" Then  'cuando hace enter en chkIva
             txtFocus.Text = "agregarNuevoDetalle()"
             Call agregarDetalle()
+            If txtFocus.Text = "nolimpiar" Then Exit Sub
             Call TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
