@@ -16,6 +16,7 @@ Partial Public Class VentasMinoristas
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
             If CONTROLLIMITE = 1 And RadioButton2.Checked = True Then
                 If CDec(TxtMoneda39.Text) < 0 Then
@@ -37,7 +38,7 @@ Partial Public Class VentasMinoristas
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
 
