@@ -626,7 +626,7 @@ Partial Public Class VentasMinoristas2
 
     ''' <summary>
     ''' txtFocus.Text acts as a command marker. "linea" adds a detail and checks the limit,
-    ''' "agregarNuevoDetalle()" starts a new line, and "nolimpiar" only moves focus back to
+    ''' "agregarNuevoDetalle()" starts a new line, and "nolimpia" only moves focus back to
     ''' TextBox9.
     ''' </summary>
     Private Sub txtFocus_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFocus.GotFocus
@@ -637,6 +637,7 @@ Partial Public Class VentasMinoristas2
             txtFocus.Text = "agregarNuevoDetalle()"
 
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
 
             TextBox9.Focus()
 
@@ -673,7 +674,7 @@ Partial Public Class VentasMinoristas2
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
     End Sub
