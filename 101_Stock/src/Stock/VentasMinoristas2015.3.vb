@@ -646,6 +646,7 @@ Partial Public Class VentasMinoristas2015
 
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
@@ -654,7 +655,7 @@ Partial Public Class VentasMinoristas2015
             TextBox9.Focus()
 
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
 
             TextBox9.Focus()
 
