@@ -18,6 +18,7 @@ Partial Public Class VentasMayoristas
             ' the block further down open the next empty row when the line is kept.
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
 
             conLineaDetalle = conLineaDetalle + 1
 
@@ -71,7 +72,7 @@ Partial Public Class VentasMayoristas
 
         End If
 
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
 
