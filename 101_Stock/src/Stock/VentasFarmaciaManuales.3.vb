@@ -508,6 +508,7 @@ Partial Public Class VentasFarmaciaManuales
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
 
             TextBox9.Focus()
         End If
@@ -523,7 +524,7 @@ Partial Public Class VentasFarmaciaManuales
 
         End If
 
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
     End Sub
