@@ -406,13 +406,14 @@ Partial Public Class VentasLX
         If Me.txtFocus.Text = "linea" Then
             Me.txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If Me.txtFocus.Text = "nolimpia" Then Exit Sub
             Me.TextBox9.Focus()
         End If
         If Me.txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
             Me.TextBox9.Focus()
         End If
-        If Me.txtFocus.Text = "nolimpiar" Then
+        If Me.txtFocus.Text = "nolimpia" Then
             'no limpiar
             Me.TextBox9.Focus()
         End If
