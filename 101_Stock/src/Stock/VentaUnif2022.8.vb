@@ -125,13 +125,14 @@ Partial Public Class VentaUnif2022
         If TxtFocus.Text = "linea" Then
             TxtFocus.Text = "agregarNuevoDetalle()"
             AgregarDetalle()
+            If TxtFocus.Text = "nolimpia" Then Exit Sub
             TxtProducto.Focus()
         End If
         If TxtFocus.Text = "agregarNuevoDetalle()" Then
             AgregarNuevoDetalle()
             TxtProducto.Focus()
         End If
-        If TxtFocus.Text = "nolimpiar" Then
+        If TxtFocus.Text = "nolimpia" Then
             TxtProducto.Focus()
         End If
     End Sub
