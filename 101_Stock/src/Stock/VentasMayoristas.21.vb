@@ -301,6 +301,7 @@ Partial Public Class VentasMayorista
             ' "nolimpia", the next If is skipped and the entered values stay on screen.
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
