@@ -369,7 +369,8 @@ Partial Public Class VentasCaja
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
-            If txtFocus.Text <> "nolimpia" Then TextBox9.Focus()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
+            TextBox9.Focus()
         End If
         ' Reached on the same focus event right after the "linea" branch, because that branch set
         ' this text before calling agregarDetalle. So one focus both adds the line and clears the
@@ -378,7 +379,7 @@ Partial Public Class VentasCaja
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
 
             TextBox9.Focus()
         End If
