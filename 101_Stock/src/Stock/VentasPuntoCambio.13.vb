@@ -418,12 +418,11 @@ Partial Public Class VentasPuntoCambio
 
     ''' <summary>
     ''' Up and Down walk a ring: TextBox23, TextBox24, TxtMoneda30, TxtMoneda29, TxtMoneda28, and
-    ''' from TxtMoneda28 back to TextBox23. The Up links for TextBox23 and TextBox30 both point to
-    ''' TextBox28 instead.
+    ''' from TxtMoneda28 back to TextBox23.
     ''' </summary>
     Private Sub TextBox23_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles TextBox23.KeyDown
         If e.KeyCode = Keys.Up Then
-            TextBox28.Focus()
+            TxtMoneda28.Focus()
         ElseIf e.KeyCode = Keys.Down Then
             TextBox24.Focus()
         End If
