@@ -73,7 +73,7 @@ Partial Public Class Ventas_modifica
     ''' </summary>
     Private Sub TextBox23_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox23.KeyDown
         If e.KeyCode = Keys.Up Then
-            TextBox28.Focus()
+            TxtMoneda28.Focus()
         ElseIf e.KeyCode = Keys.Down Then
             TextBox24.Focus()
         End If
