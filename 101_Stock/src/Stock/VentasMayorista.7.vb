@@ -550,7 +550,7 @@ Partial Public Class VentasMayorista
                 TextBox11.Text = CStr(1)
             End If
         Else
-            If cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod." Then
+            If cmdGrabar.Enabled And (cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod.") Then
                 If detVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
@@ -565,7 +565,7 @@ Partial Public Class VentasMayorista
                 TextBox11.Text = CStr(0)
             End If
         Else
-            If cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod." Then
+            If cmdGrabar.Enabled And (cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod.") Then
                 If detVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
