@@ -49,7 +49,7 @@ Partial Public Class Ventas
                 TextBox11.Text = 1
             End If
         Else
-            If cmdGrabar.Text = "&Grabar" And cmdGrabar.Text = "&GrabarMod." Then
+            If cmdGrabar.Enabled And (cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod.") Then
                 If detVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
@@ -68,7 +68,7 @@ Partial Public Class Ventas
                 TextBox11.Text = 0
             End If
         Else
-            If cmdGrabar.Text = "&Grabar" And cmdGrabar.Text = "&GrabarMod." Then
+            If cmdGrabar.Enabled And (cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod.") Then
                 If detVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
