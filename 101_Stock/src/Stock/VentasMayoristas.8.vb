@@ -478,6 +478,7 @@ Partial Public Class VentasMayoristas
         If TextBox8.Text = "" Then
             Mensaje("Ingrese un Tipo de Comprobante", WinPopup1)
             TextBox8.Focus()
+            e.Handled = True
         Else
             If InStr(Principal.StringCadena, Chr(KeyAscii)) = 0 Then
                 KeyAscii = 0
