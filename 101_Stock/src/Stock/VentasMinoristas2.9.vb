@@ -279,6 +279,7 @@ Partial Public Class VentasMinoristas2
         If TextBox8.Text = "" Then
             Mensaje("Ingrese un Tipo de Comprobante", WinPopup1)
             TextBox8.Focus()
+            e.Handled = True
             Exit Sub
         End If
 
