@@ -636,6 +636,7 @@ Partial Public Class VentasMinoristas2015
         If TextBox8.Text = "" Then
             Principal.Mensaje("Ingrese un Tipo de Comprobante", WinPopup1)
             TextBox8.Focus()
+            e.Handled = True
             Exit Sub
         End If
         If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
