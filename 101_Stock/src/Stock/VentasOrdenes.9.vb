@@ -340,6 +340,7 @@ Partial Public Class VentasOrdenes
         If TextBox8.Text = "" Then
             Mensaje("Ingrese un Tipo de Comprobante", WinPopup1)
             TextBox8.Focus()
+            e.Handled = True
         Else
             If InStr(StringCadena, Chr(tecla)) = 0 Then
                 tecla = 0
