@@ -44,6 +44,7 @@ Partial Public Class VentasSalon
         If TextBox8.Text = "" Then
             Mensaje("Ingrese un Tipo de Comprobante", WinPopup1)
             TextBox8.Focus()
+            e.Handled = True
         Else
             If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
                 KeyAscii = 0
