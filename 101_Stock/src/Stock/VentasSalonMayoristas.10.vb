@@ -184,6 +184,8 @@ Partial Public Class VentasSalonMayoristas
                 dgEnvase.TableStyles.Clear()
                 dgEnvase.DataSource = Nothing
                 MakeTotales()
+                TextBox6.Enabled = True
+                TextBox6.ReadOnly = False
                 TextBox2.Focus()
                 ResumenEnvase()
                 Exit Sub
