@@ -349,7 +349,7 @@ Partial Public Class VentasMinoristasCaja
                 LimpiaFormaPago()
             Next
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             MakeDataStyleCobranza()
         End Try
