@@ -502,6 +502,7 @@ Partial Public Class VentasMayoristas
                 LimpiaFormaPago()
             Next
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             MakeDataStyleCobranza()
         End Try
