@@ -235,6 +235,7 @@ Partial Public Class VentasMinoristas
                 LimpiaFormaPago()
             Next
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally : MakeDataStyleCobranza()
         End Try
     End Sub
