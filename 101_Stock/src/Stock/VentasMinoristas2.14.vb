@@ -202,7 +202,7 @@ Partial Public Class VentasMinoristas2
             Next
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
 
             MakeDataStyleCobranza()
