@@ -491,7 +491,7 @@ Partial Public Class VentasMinoristas2015
         dtCab = sentVentas.DsRecorrerCuotas(CLng(Val(TextBox1.Text)))
         LimpiaFormaPago()
         Limpiardetallepago()
-        ' Errors are swallowed, and instalments added before a failure stay. Finally always
+        ' Errors are shown, and instalments added before a failure stay. Finally always
         ' rebuilds the grid style.
         Try
             Dim ri As Integer
@@ -504,6 +504,7 @@ Partial Public Class VentasMinoristas2015
                 LimpiaFormaPago()
             Next
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             MakeDataStyleCobranza()
         End Try
