@@ -95,6 +95,8 @@ Partial Public Class VentasMinoristas
 
 
         Catch ex As Exception
+            vueltaregalo = 0
+            NoForzarBajaLineaParaPoderAplicarLosDescuentos = False
             MsgBox(ex.Message)
         End Try
     End Sub
