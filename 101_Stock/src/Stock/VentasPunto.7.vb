@@ -582,7 +582,7 @@ Partial Public Class VentasPunto
                                             "ISNULL(RTRIM(C.DIRECCION), '') AS DIRECCION, ISNULL(CAST(C.NUMEROCASA AS VARCHAR(20)), '') AS NUMEROCASA, ISNULL(C.CODCIUDADDE, 0) AS CODCIUDADDE" & vbNewLine &
                                             "FROM CLIENTES C" & vbNewLine &
                                             "LEFT JOIN VENDEDOR V ON C.CODVENDEDOR = V.CODVENDEDOR" & vbNewLine &
-                                            "WHERE C.NUMCLIENTE = '" & txtCliente.Text.Trim.Replace("'", "''") & "'"
+                                            "WHERE C.NUMCLIENTE = '" & txtCliente.Text.Trim.Replace("'", "''") & "' AND C.CODEMPRESA = " & Principal.EmpCodigo
 
                     dtCliente = sentFuncion.CargarDataTable(consulta)
 
