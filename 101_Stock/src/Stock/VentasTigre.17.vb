@@ -127,7 +127,7 @@ Partial Public Class VentasTigre
                     TextBox26.Text = ""
                     TextBox26.Focus()
                 Else
-                    Label48.Text = sentFuncion.Descripcion_Tabla("DESOBRA", "OBRA", "NUMOBRA", TextBox26.Text, EmpCodigo, True)
+                    Label48.Text = sentFuncion.Descripcion_Tabla("DESOBRA", "OBRA", "CODOBRA", TextBox26.Tag, EmpCodigo, True)
                 End If
             End If
         End If
