@@ -246,11 +246,11 @@ Partial Public Class VentasPunto
                 End If
 
                 If nodeCollection.Attributes.GetNamedItem("key").Value = "VentasPuntoColor1" Then
-                    ' Color.FromName with an unknown name gives a colour whose ARGB value is 0.
-                    TopLeftColor.Color = System.Drawing.Color.FromName(nodeCollection.Attributes.GetNamedItem("value").Value.ToString)
+                    ' AColor reads a saved hex ARGB name as well as a colour name.
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodeCollection.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodeCollection.Attributes.GetNamedItem("key").Value = "VentasPuntoColor2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(nodeCollection.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodeCollection.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
