@@ -267,10 +267,10 @@ Partial Public Class VentasPuntoCambio
                     End If
                 End If
                 If unNodo.Attributes.GetNamedItem("key").Value = "VentasPuntoColor1" Then
-                    Me.TopLeftColor.Color = Color.FromName(unNodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(unNodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If unNodo.Attributes.GetNamedItem("key").Value = "VentasPuntoColor2" Then
-                    Me.BottomRightColor.Color = Color.FromName(unNodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(unNodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next unNodo
