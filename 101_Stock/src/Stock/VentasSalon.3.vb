@@ -74,10 +74,10 @@ Partial Public Class VentasSalon
                 If nodo.Attributes.GetNamedItem("key").Value = "VentasColor1" Then
                     ' The value is a Color.Name string, the same form ColorChanged stores in
                     ' Color1.
-                    TopLeftColor.Color = System.Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString())
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "VentasColor2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString())
                 End If
             End If
         Next nodo
