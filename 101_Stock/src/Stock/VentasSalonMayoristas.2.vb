@@ -74,10 +74,10 @@ Partial Public Class VentasSalonMayoristas
 		For Each nodo In xmlDoc.Item("configuration").Item("Usuario")
 			If nodo.Name = "add" Then
 				If nodo.Attributes.GetNamedItem("key").Value = "VentasColor1" Then
-					TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+					TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
 				End If
 				If nodo.Attributes.GetNamedItem("key").Value = "VentasColor2" Then
-					BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+					BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
 				End If
 			End If
 		Next
