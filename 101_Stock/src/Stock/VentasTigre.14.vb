@@ -347,10 +347,10 @@ Partial Public Class VentasTigre
                 End If
 
                 If xnode.Attributes.GetNamedItem("key").Value = "VentasColor1" Then
-                    TopLeftColor.Color = Color.FromName(xnode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(xnode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If xnode.Attributes.GetNamedItem("key").Value = "VentasColor2" Then
-                    BottomRightColor.Color = Color.FromName(xnode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(xnode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
 
