@@ -234,12 +234,11 @@ Partial Public Class VentasNetas
                     End If
                 End If
                 If C.Attributes.GetNamedItem("key").Value = "VentasColor1" Then
-                    ' An unknown colour name gives Color.FromName a colour with all ARGB
-                    ' components zero.
-                    TopLeftColor.Color = Color.FromName(C.Attributes.GetNamedItem("value").Value.ToString)
+                    ' AColor reads a saved hex ARGB name as well as a colour name.
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(C.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If C.Attributes.GetNamedItem("key").Value = "VentasColor2" Then
-                    BottomRightColor.Color = Color.FromName(C.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(C.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
