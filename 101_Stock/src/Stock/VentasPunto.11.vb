@@ -144,12 +144,13 @@ Partial Public Class VentasPunto
                     StockNegativo = dr.Item("StockNegativo")
 
                 End While
-            Catch
+            Catch exLectura As Exception
+                Mensaje(exLectura.Message)
             Finally
                 dr.Close()
             End Try
-        Catch
-
+        Catch exConfig As Exception
+            Mensaje(exConfig.Message)
         End Try
 
 
