@@ -763,11 +763,13 @@ Partial Public Class VentasPuntoCopia
 
                 End While
 
-            Catch
+            Catch exLectura As Exception
+                Mensaje(exLectura.Message)
             Finally
                 dr.Close()
             End Try
-        Catch
+        Catch exConfig As Exception
+            Mensaje(exConfig.Message)
         End Try
     End Sub
     Private Sub TxtMoneda5_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtMoneda5.KeyDown
