@@ -184,7 +184,7 @@ Partial Public Class VentasPuntoCopia
         Dim sentFuncion As New Funcion.Funcion
 
         ' These shared Bus fields configure the BuscarCodigo dialog and must be set before it is
-        ' shown. The chosen code is stored in campo_clave_tablas1.
+        ' shown. The chosen code is stored in campo_clave_tablas, which buscar reads.
         campo_clave_tablas = 0
         CodigoBus = "P.CODPRODUCTO"
         DescripcionBus = "RTRIM(P.DESPRODUCTO) + ' - '  + RTRIM(L.DESLINEA)"
@@ -196,7 +196,7 @@ Partial Public Class VentasPuntoCopia
         If f.DialogResult = Windows.Forms.DialogResult.OK Then
             Dim oParam As parametros
             oParam = f.ResultadoBusqueda()
-            campo_clave_tablas1 = oParam.CodBuscar
+            campo_clave_tablas = oParam.CodBuscar
         End If
         f.Dispose()
     End Sub
