@@ -581,6 +581,7 @@ WHERE R.CODVENTA = " & _codVenta
         Dim buscar As New BuscarCodigo
         Dim rrm As New Funcion.Funcion
         campo_clave_tablas1 = 0
+        campo_clave_tablas = 0
 
         CodigoBus = nombre_campo_codigo
         DescripcionBus = campo_para_busqueda
@@ -597,8 +598,7 @@ WHERE R.CODVENTA = " & _codVenta
         buscar.ShowDialog()
         If buscar.DialogResult = Windows.Forms.DialogResult.OK Then
             Dim resultado As parametros = buscar.ResultadoBusqueda
-            ' A cancelled search leaves campo_clave_tablas unchanged, while campo_clave_tablas1 is
-            ' always reset to "0".
+            ' A cancelled search leaves campo_clave_tablas at 0, as campo_clave_tablas1.
             campo_clave_tablas = resultado.CodBuscar
         End If
 
