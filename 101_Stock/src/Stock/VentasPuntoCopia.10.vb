@@ -235,14 +235,14 @@ Partial Public Class VentasPuntoCopia
         Me.BindingContext(dsRecorrer, "Table").Position = p - 1
     End Sub
     ''' <summary>
-    ''' Only campo_clave_tablas1 is reset. If the dialog is cancelled, campo_clave_tablas keeps its
-    ''' previous value.
+    ''' campo_clave_tablas is reset, so a cancelled dialog leaves 0 for the caller.
     ''' </summary>
     Public Sub buscar_tabla(ByVal nombre_tabla As String, ByVal campo_para_busqueda As String, ByVal nombre_campo_codigo As String, ByVal nombre_campo_numcodigo As String)
         Dim f As New BuscarCodigo
         Dim sentFuncion As New Funcion.Funcion
 
         campo_clave_tablas1 = 0
+        campo_clave_tablas = 0
         CodigoBus = nombre_campo_codigo
         DescripcionBus = campo_para_busqueda
         NumCodigoBus = nombre_campo_numcodigo
@@ -368,7 +368,7 @@ Partial Public Class VentasPuntoCopia
             TextBox5.Focus()
         End If
         ' '*' opens the branch search and fills the number and description. It is swallowed so it
-        ' is not typed. A cancelled search reloads the previous key.
+        ' is not typed.
         If key = 42 Then
             key = 0
             buscar_tabla("SUCURSAL", "DESSUCURSAL", "CODSUCURSAL", "NUMSUCURSAL")
