@@ -1005,10 +1005,13 @@ Partial Public Class ComprasTipoGasto
     End Sub
 
     ''' <summary>
-    ''' Focus reaching the link, as Enter in TxtMoneda2 does, already adds the line.
+    ''' Focus reaching the link by keyboard, as Enter in TxtMoneda2 does, adds the line; a mouse
+    ''' click adds it in LinkLabel1_Click.
     ''' </summary>
     Private Sub LinkLabel1_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles LinkLabel1.Enter
-        AgregarDetalle()
+        If Control.MouseButtons = MouseButtons.None Then
+            AgregarDetalle()
+        End If
     End Sub
 
 #End Region
