@@ -106,7 +106,7 @@ Partial Public Class VentasTigre
         ' Cleared first so a denied attempt never leaves a previous authorizer in UsuarioVenta.
         UsuarioVenta = 0
 
-        Dim f As New AccesoAutorizado()
+        Using f As New AccesoAutorizado()
         f.ShowDialog()
         ' The dialog must accept the credentials, and that user must also have access to the
         ' "Ventas" module. A result of 0 means no access.
@@ -122,6 +122,7 @@ Partial Public Class VentasTigre
         Else
             MsgBox("Acceso Denegado... Usted no puede grabar este comprobante!!!", MsgBoxStyle.Critical, "Control de Acceso")
         End If
+        End Using
 
     End Sub
     Private Sub cmdGrabar_Click(sender As System.Object, e As System.EventArgs) Handles cmdGrabar.Click
