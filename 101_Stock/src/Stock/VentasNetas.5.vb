@@ -247,7 +247,7 @@ Validar:
                 End If
 
                 UsuarioVenta = 0
-                Dim Frm1 As New AccesoAutorizado
+                Using Frm1 As New AccesoAutorizado
                 Frm1.ShowDialog()
                 If Frm1.Tag = True Then
                     ModuloCodigo = "Ventas"
@@ -262,6 +262,7 @@ Validar:
                     MsgBox("Acceso Denegado... Usted no puede grabar este comprobante!!!", MsgBoxStyle.Critical, "Control de Acceso")
                     Exit Sub
                 End If
+                End Using
 
                 Dim reversor As Long = TextBox3.Tag
 
