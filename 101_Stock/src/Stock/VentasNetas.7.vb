@@ -94,7 +94,7 @@ Partial Public Class VentasNetas
     Private Sub cmdAnular_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAnular.Click
         ' Cleared first so an earlier authorization never carries over to a denied attempt.
         UsuarioVenta = 0
-        Dim dlg As New AccesoAutorizado()
+        Using dlg As New AccesoAutorizado()
         dlg.ShowDialog()
         If dlg.Tag = True Then
 
@@ -113,6 +113,7 @@ Partial Public Class VentasNetas
         Else
             MsgBox("Acceso Denegado... Usted no puede grabar este comprobante!!!", MsgBoxStyle.Critical, "Control de Acceso")
         End If
+        End Using
     End Sub
 
     Private Sub cmdGrabar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGrabar.Click
