@@ -291,7 +291,7 @@ Namespace Stock
                     ' so that case goes straight on to the frequency field.
                     If Val(NumericUpDown1.Text) > 1 Then
 
-                        Dim frm As New AccesoAutorizado
+                        Using frm As New AccesoAutorizado
                         frm.ShowDialog()
 
                         ' frm.Tag = True means the dialog was confirmed. The permission for the
@@ -313,6 +313,7 @@ Namespace Stock
                             NumericUpDown1.Focus()
                             Exit Sub
                         End If
+                        End Using
 
                     Else
                         TextBox26.Focus()
