@@ -89,7 +89,7 @@ Partial Public Class VentasOrdenes
                 Else
                     Select Case MsgBox("Para ingresar un Descuento necesita autorización del Administrador", MsgBoxStyle.OkCancel Or MsgBoxStyle.Information, "Venta")
                         Case MsgBoxResult.Ok
-                            Dim altaAcceso As New AccesoAdministrador
+                            Using altaAcceso As New AccesoAdministrador
                             altaAcceso.ShowDialog()
 
                             If altaAcceso.NivelDevuelto = 1 Then
@@ -101,6 +101,7 @@ Partial Public Class VentasOrdenes
 
                                 Exit Sub
                             End If
+                            End Using
                         Case Else
                             Mensaje("Descuento cancelado", WinPopup1)
                             limpiarDetalle()
