@@ -100,6 +100,7 @@ Partial Public Class VentasSalonMayoristas
                     Dim ingresoAdmin = New AccesoAdministrador
                     ingresoAdmin.ShowDialog()
                     Dim estado As Integer = ingresoAdmin.NivelDevuelto
+                    ingresoAdmin.Dispose()
                     If estado = 1 Then
                         Mensaje("Descuento concedido", WinPopup1)
                     Else
