@@ -155,7 +155,7 @@ Partial Public Class VentasMinoristasCaja
                     Exit Sub
                 End If
                 If MsgBox("Para ingresar un Descuento necesita autorización del Administrador", MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "Venta") = MsgBoxResult.Ok Then
-                    Dim Acceso As New AccesoAdministrador
+                    Using Acceso As New AccesoAdministrador
                     Acceso.ShowDialog()
                     If Acceso.NivelDevuelto = 1 Then
                         Mensaje("Descuento concedido", WinPopup1)
@@ -165,6 +165,7 @@ Partial Public Class VentasMinoristasCaja
                         TextBox9.Focus()
                         Exit Sub
                     End If
+                    End Using
                 Else
                     Mensaje("Descuento cancelado", WinPopup1)
                     limpiarDetalle()
