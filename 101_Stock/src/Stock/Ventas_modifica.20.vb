@@ -185,6 +185,7 @@ Partial Public Class Ventas_modifica : Inherits System.Windows.Forms.Form
             Dim AccesoAdmin As New AccesoAdministrador
             AccesoAdmin.ShowDialog()
             ValorDevuelto = AccesoAdmin.NivelDevuelto
+            AccesoAdmin.Dispose()
             ' Only level 1 authorises saving. Any other returned level clears CondicionGrabar,
             ' revoking an earlier authorisation.
             If ValorDevuelto = 1 Then
