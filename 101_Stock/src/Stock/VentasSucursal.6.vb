@@ -91,6 +91,7 @@ Partial Public Class VentasSucursal
                     Else
                         TextBox2.Focus()
                     End If
+                    v.Dispose()
                 Else
                     If sentFuncion.Validar_Tabla("ISNULL(ESTADOCLIENTE,0)", "CLIENTES", "CODCLIENTE", TextBox2.Tag, EmpCodigo, "") = 1 Then
                         MsgBox("Solicite al administrador activar el cliente", vbInformation, "Cliente Inactivo")
