@@ -74,6 +74,7 @@ Partial Public Class VentasPuntoCambio
                     Else
                         TextBox2.Focus()
                     End If
+                    modSolicitudC.Dispose()
 
                 Else
                     TextBox7.Focus()
