@@ -642,7 +642,7 @@ Partial Public Class VentasPuntoCopia
     Private Sub cmdImprimirTicketCambio_Click(sender As Object, e As EventArgs) Handles cmdImprimirTicketCambio.Click
 
         ' Mostrar un mensaje de confirmación
-        Dim frmmen As New frmMensaje
+        Using frmmen As New frmMensaje
         frmmen.lblMensaje.Text = "¿Desea imprimir el ticket de cambio para el comprobante " & TextBox3.Text & " - " & TextBox4.Text & "?"
         frmmen.ShowDialog()
         If frmmen.DialogResult = Windows.Forms.DialogResult.Yes Then Else Exit Sub
@@ -709,6 +709,7 @@ Partial Public Class VentasPuntoCopia
             ' Mostrar un mensaje de error si la entrada no es un número válido
             MsgBox("Por favor, ingrese un valor numérico válido.")
         End If
+        End Using
     End Sub
 
     Private Sub ImprimirTicketCambio(nomImpresora As String)
