@@ -177,6 +177,7 @@ Partial Public Class VentasPuntoCopia
                 Loop
                 ImprimirTicket2(CadCantTickets)
             End If
+            Frm.Dispose()
 
         End If
 
