@@ -47,7 +47,7 @@ Partial Public Class VentasMinoristas
                 Else
                     If MsgBox("Para ingresar un Descuento necesita autorización del Administrador", MsgBoxStyle.OkCancel + MsgBoxStyle.Information, "Venta") = MsgBoxResult.Ok Then
 
-                        Dim x As New AccesoAdministrador
+                        Using x As New AccesoAdministrador
                         x.ShowDialog()
 
                         Select Case x.NivelDevuelto
@@ -59,6 +59,7 @@ Partial Public Class VentasMinoristas
                                 TextBox9.Focus()
                                 Exit Sub
                         End Select
+                        End Using
                     Else
                         Mensaje("Descuento cancelado", WinPopup1)
                         limpiarDetalle()
