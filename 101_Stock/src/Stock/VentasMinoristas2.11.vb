@@ -328,7 +328,7 @@ Partial Public Class VentasMinoristas2
                     Exit Sub
                 Else
                     If MsgBox("Para ingresar un Descuento necesita autorización del Administrador", MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "Venta") = MsgBoxResult.Ok Then
-                        Dim Frm As New AccesoAdministrador
+                        Using Frm As New AccesoAdministrador
                         Frm.ShowDialog()
                         If Frm.NivelDevuelto = 1 Then
                             Dim msg As String = "Descuento concedido"
@@ -340,6 +340,7 @@ Partial Public Class VentasMinoristas2
                             TextBox9.Focus()
                             Exit Sub
                         End If
+                        End Using
                     Else
                         Dim msg As String = "Descuento cancelado"
                         Mensaje(msg, WinPopup1)
