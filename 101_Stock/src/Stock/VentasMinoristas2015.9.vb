@@ -294,7 +294,7 @@ Partial Public Class VentasMinoristas2015
                     Exit Sub
                 Else
                     If MsgBox("Para ingresar un Descuento necesita autorización del Administrador", MsgBoxStyle.OkCancel + MsgBoxStyle.Information + MsgBoxStyle.DefaultButton1, "Venta") = MsgBoxResult.Ok Then
-                        Dim Acceso As New AccesoAdministrador
+                        Using Acceso As New AccesoAdministrador
                         Acceso.ShowDialog()
                         If Acceso.NivelDevuelto = 1 Then
                             Mensaje("Descuento concedido", WinPopup1)
@@ -304,6 +304,7 @@ Partial Public Class VentasMinoristas2015
                             TextBox9.Focus()
                             Exit Sub
                         End If
+                        End Using
                     Else
                         Mensaje("Descuento cancelado", WinPopup1)
                         limpiarDetalle()
