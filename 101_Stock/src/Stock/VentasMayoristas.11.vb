@@ -166,7 +166,7 @@ Partial Public Class VentasMayoristas
                 Exit Sub
             Else
                 If MsgBox("Para ingresar un Descuento necesita autorización del Administrador", vbOKCancel + vbInformation, "Venta") = vbOK Then
-                    Dim accesoAdmin As New AccesoAdministrador()
+                    Using accesoAdmin As New AccesoAdministrador()
                     accesoAdmin.ShowDialog()
                     If accesoAdmin.NivelDevuelto = 1 Then
                         Principal.Mensaje("Descuento concedido", WinPopup1)
@@ -176,6 +176,7 @@ Partial Public Class VentasMayoristas
                         TextBox9.Focus()
                         Exit Sub
                     End If
+                    End Using
                 Else
                     Principal.Mensaje("Descuento cancelado", WinPopup1)
                     limpiarDetalle()
