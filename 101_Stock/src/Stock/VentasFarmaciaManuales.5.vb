@@ -215,7 +215,7 @@ Partial Public Class VentasFarmaciaManuales
             ' permission is then checked again for the current Principal.UsuCodigo.
             ' Principal.ModuloCodigo is changed for the whole application, not just this form.
             If Me.Tag = 2 Then
-                Dim accaut As New AccesoAutorizado
+                Using accaut As New AccesoAutorizado
                 accaut.ShowDialog()
                 If accaut.Tag = True Then
                     Principal.ModuloCodigo = "Ventas"
@@ -229,6 +229,7 @@ Partial Public Class VentasFarmaciaManuales
                     MsgBox("Acceso Denegado... Usted no puede grabar este comprobante!!!", MsgBoxStyle.Critical, "Control de Acceso")
                     Exit Sub
                 End If
+                End Using
             End If
             '**********Control de acceso***********
             If Me.cmdGrabar.Text = "&Grabar" Then
