@@ -624,7 +624,7 @@ Partial Public Class VentasLX
                     If Val(DirectCast(TxtMoneda29, TextBox).Text) > 2 Then
 
                         If Val(DirectCast(TxtMoneda29, TextBox).Text) < 5 Then
-                            Dim negacionrec As New AccesoAutorizado
+                            Using negacionrec As New AccesoAutorizado
                             Call negacionrec.ShowDialog()
                             If negacionrec.Tag = True Then
                                 ModuloCodigo = "AUTORIZAR"
@@ -638,6 +638,7 @@ Partial Public Class VentasLX
                                 DirectCast(TxtMoneda29, TextBox).Focus()
                                 Exit Sub
                             End If
+                            End Using
                         Else
                             Call Mensaje("El porcentaje de descuento no puede superar el 4%")
                             DirectCast(TxtMoneda29, TextBox).Focus()
