@@ -436,7 +436,7 @@ Partial Public Class VentasLX
                             Exit Sub
                         End If
 
-                        Dim k As New AccesoModificar
+                        Using k As New AccesoModificar
                         k.ShowDialog()
                         If k.Tag = True Then
                             ModuloCodigo = "Facturar Negativo"
@@ -457,6 +457,7 @@ Partial Public Class VentasLX
                             dr.Close()
                             Exit Sub
                         End If
+                        End Using
                     Else
                         If cantVenta <= 0 Then
                             MsgBox("Este producto no tiene existencia en esta Sucursal...Verifique!!!")
