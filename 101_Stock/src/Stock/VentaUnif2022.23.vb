@@ -120,9 +120,13 @@ Partial Public Class VentaUnif2022
                             trdAnula.Start()
 
                         Else
+                            frmMotivo.Dispose()
+                            msg.Dispose()
                             Exit Function
                         End If
                     Else
+                        frmMotivo.Dispose()
+                        msg.Dispose()
                         Exit Function
                     End If
                     frmMotivo.Dispose()
@@ -156,7 +160,7 @@ Partial Public Class VentaUnif2022
         ' The previous authorized user is cleared so that a denied or cancelled authorization
         ' leaves no user set.
         UsuarioVenta = 0
-        Dim frm As New AccesoAutorizado
+        Using frm As New AccesoAutorizado
         frm.ShowDialog()
 
         If frm.Tag = True Then
@@ -175,6 +179,7 @@ Partial Public Class VentaUnif2022
         Else
             MsgBox("Acceso Denegado... Usted no puede grabar este comprobante!!!", MsgBoxStyle.Critical, "Control de Acceso")
         End If
+        End Using
 
     End Sub
 
