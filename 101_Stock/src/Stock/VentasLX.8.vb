@@ -123,6 +123,7 @@ Partial Public Class VentasLX
                     Else
                         TextBox2.Focus()
                     End If
+                    editarcliente.Dispose()
                 Else
                     If sentFuncion.Validar_Tabla("ISNULL(ESTADOCLIENTE,0)", "CLIENTES", "CODCLIENTE", TextBox2.Tag, EmpCodigo, "") = 1 Then
                         MsgBox("Solicite al administrador activar el cliente", MsgBoxStyle.Information, "Cliente Inactivo")
