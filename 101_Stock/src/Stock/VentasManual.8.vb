@@ -95,6 +95,7 @@ Partial Public Class VentasManual
 
                                     Label57.RightToLeft = RightToLeft.No
                                 End If
+                                msg.Dispose()
                             End If
                         Else
                             TextBox33.Text = ""
