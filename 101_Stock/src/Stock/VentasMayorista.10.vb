@@ -385,6 +385,7 @@ Partial Public Class VentasMayorista
             ' Val turns the document number to 0 when it does not start with digits.
             sentinformes.ImprimirBoletaVenta(nomImpresora, Val(TextBox1.Text), SucCodigo, canDecimales, EmpCodigo, "")
         End If
+        dialog.Dispose()
     End Sub
 
     Private Sub Label51_Click(sender As Object, e As EventArgs) Handles Label51.Click
