@@ -183,6 +183,7 @@ Partial Public Class VentasCaja
                 End If
 
             End If
+            frm.Dispose()
         End If
     End Sub
 
