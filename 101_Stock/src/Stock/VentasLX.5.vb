@@ -85,6 +85,7 @@ Partial Public Class VentasLX
             TxtMoneda29.ReadOnly = False
             TxtMoneda17.ReadOnly = False
         End If
+        tipoFactura.Dispose()
         'CONTROLO EL ESTADO QUE TIENE EL CLIENTE,SI ES
         'BLOQUEADO NO PERMITE REALIZAR VENTAS
         'PREGUNTO SI LA FORMA DE PAGO ES DIFERENTE
@@ -361,7 +362,7 @@ Partial Public Class VentasLX
                                 Exit Sub
                             Else
 
-                                Dim acceso As New AccesoAutorizado
+                                Using acceso As New AccesoAutorizado
                                 acceso.ShowDialog()
                                 If acceso.Tag = True Then
                                     Principal.ModuloCodigo = "Facturar Negativo"
@@ -374,6 +375,7 @@ Partial Public Class VentasLX
                                     TextBox9.Focus()
                                     Exit Sub
                                 End If
+                                End Using
 
                             End If
                         Else
