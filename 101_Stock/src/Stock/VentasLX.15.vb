@@ -358,6 +358,7 @@ Partial Public Class VentasLX
         frmM.lblMensaje.Text = "Desea imprimir el Pedido"
         frmM.ShowDialog()
         If frmM.DialogResult = DialogResult.Yes Then
+            nomImpresora = ""
             ' The order printer is tied to the PED voucher type. Code 0 means that type does not
             ' exist for this company.
             Dim codComprobante As Long = Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", "PED", CStr(EmpCodigo), "")
