@@ -229,6 +229,7 @@ Partial Public Class VentasLX
                 ImprimirComprobante()
             Else
             End If
+            frmM.Dispose()
         End If
     End Sub
     Private Sub consultaproductos()
