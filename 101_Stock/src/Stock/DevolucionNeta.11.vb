@@ -116,6 +116,8 @@ Partial Public Class DevolucionNeta
         objfrmMensaje.lblMensaje.Text = "Desea imprimir este Comprobante"
         objfrmMensaje.ShowDialog()
         If objfrmMensaje.DialogResult = Windows.Forms.DialogResult.Yes Then
+            nomImpresora = ""
+            nomImpresora2 = ""
             traerimpresora()
             If nomImpresora = "" Or nomImpresora2 = "" Then
                 Try
