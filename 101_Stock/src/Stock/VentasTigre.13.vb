@@ -321,6 +321,7 @@ Partial Public Class VentasTigre
         If Not Cantvariable > 0 Then
             Mensaje("Verifique la cantidad debe ser mayor a 0 ")
             TxtMoneda3.Focus()
+            dr.Close()
             Exit Sub
         End If
         ' exprod is the product's stock across the whole company. Cantidad is the stock in the
@@ -369,8 +370,8 @@ Partial Public Class VentasTigre
                     End If
                 End If
             End While
-            dr.Close()
         End If
+        dr.Close()
     End Sub
     Private Sub ImprimirComprobante()
         Dim frmMsg As New frmMensaje
