@@ -291,6 +291,7 @@ Partial Public Class VentasFarmacia
     Private Function ValidarCantidad(ByVal codProducto As Long, ByVal codSucursal As Long, ByVal cantidad As Decimal) As Decimal
         dr = sentVentas.Producto_Sucursal(codProducto, codSucursal)
         If Not dr.HasRows Then
+            dr.Close()
             Return 0
         Else
             dr.Read()
