@@ -36,7 +36,11 @@ Partial Public Class VentasMinoristas
     Private Sub cmdImportacion_Click(sender As Object, e As EventArgs) Handles cmdImportacion.Click
 
 
-        RecorrerDir(DirOrigen, CStr(codSucursalPertenece))
+        Try
+            RecorrerDir(DirOrigen, CStr(codSucursalPertenece))
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Ha ocurrido un error al intentar leer los archivos!")
+        End Try
         CodTicket = 0
         Try
             If CheckBox3.Checked Then
