@@ -314,7 +314,11 @@ Partial Public Class VentasMinoristas2015
 
 
     Private Sub cmdImportacion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdImportacion.Click
-        RecorrerDir(DirOrigen, codSucursalPertenece)
+        Try
+            RecorrerDir(DirOrigen, codSucursalPertenece)
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Ha ocurrido un error al intentar leer los archivos!")
+        End Try
         CodTicket = 0
         Try
             If (CheckBox3.Checked) Then
