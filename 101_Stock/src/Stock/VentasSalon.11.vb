@@ -323,6 +323,8 @@ Partial Public Class VentasSalon
             reporte.PrintOptions.ApplyPageMargins(pageMargins)
         End If
         reporte.PrintToPrinter(1, False, 0, 0)
+        reporte.Close()
+        reporte.Dispose()
     End Sub
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
