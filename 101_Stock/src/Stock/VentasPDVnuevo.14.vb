@@ -115,6 +115,8 @@ Partial Public Class VentasPDVnuevo
             reporte.PrintOptions.PrinterName = nomImpresora
             ' One uncollated copy. Page range 0 to 0 prints every page.
             reporte.PrintToPrinter(1, False, 0, 0)
+            reporte.Close()
+            reporte.Dispose()
 
         End If
 
