@@ -56,6 +56,8 @@ Partial Public Class VentasSucursal
             reporte.PrintOptions.PrinterName = nomImpresora
             ' This prints one uncollated copy; start and end page 0 print every page.
             reporte.PrintToPrinter(1, False, 0, 0)
+            reporte.Close()
+            reporte.Dispose()
         End If
     End Sub
 
