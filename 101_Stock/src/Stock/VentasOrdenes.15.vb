@@ -53,6 +53,8 @@ Partial Public Class VentasOrdenes
                     End If
                     ' Prints one uncollated copy. Start and end page 0 mean all pages.
                     reporte.PrintToPrinter(1, False, 0, 0)
+                    reporte.Close()
+                    reporte.Dispose()
                 End If
 
                 ' Impresion de tickeados
