@@ -190,6 +190,8 @@ Namespace Stock
             Catch ex As Exception
                 MsgBox(ex.ToString)
             End Try
+            reporte.Close()
+            reporte.Dispose()
             Mensajes("Imprimiendo Factura...")
 
         End Sub
