@@ -284,6 +284,8 @@ Partial Public Class VentasMinoristasCaja
         End If
         ' Prints one uncollated copy. A start and end page of 0 prints every page.
         Principal.reporte.PrintToPrinter(1, False, 0, 0)
+        Principal.reporte.Close()
+        Principal.reporte.Dispose()
         actualizarImpreso()
     End Sub
 
