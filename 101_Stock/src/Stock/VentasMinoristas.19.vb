@@ -339,6 +339,8 @@ no_tiket:
 
                 ' This prints one copy, not collated. Start and end pages of 0 print every page.
                 Principal.reporte.PrintToPrinter(1, False, 0, 0)
+                Principal.reporte.Close()
+                Principal.reporte.Dispose()
             End If
 
             ' This is reached after the AUI ticket path and after the Crystal report path.
