@@ -501,6 +501,8 @@ Namespace Stock
                 reporte.PrintOptions.PrinterName = nomImpresora
                 ' One copy, not collated; start and end page 0 print every page.
                 reporte.PrintToPrinter(1, False, 0, 0)
+                reporte.Close()
+                reporte.Dispose()
             End If
         End Sub
         Private Sub TxtMoneda30_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMoneda30.Validated
