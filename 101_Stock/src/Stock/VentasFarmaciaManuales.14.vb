@@ -528,6 +528,8 @@ Partial Public Class VentasFarmaciaManuales
         reporte.PrintOptions.PrinterName = nomImpresora
         ' Prints one uncollated copy. A page range of 0 to 0 prints every page.
         reporte.PrintToPrinter(1, False, 0, 0)
+        reporte.Close()
+        reporte.Dispose()
 
     End Sub
 
