@@ -476,6 +476,8 @@ Partial Public Class VentasManual
             reporte.PrintOptions.PrinterName = nomImpresora
             ' One copy, no collation, and start and end page 0, which prints every page.
             reporte.PrintToPrinter(1, False, 0, 0)
+            reporte.Close()
+            reporte.Dispose()
         End If
     End Sub
     ''' <summary>
