@@ -222,6 +222,8 @@ Partial Public Class VentasMayoristas
         ' One copy, not collated. Start and end page 0 tell Crystal to print all pages. This path
         ' never calls actualizarImpreso, so the print count is not updated here.
         reporte.PrintToPrinter(1, False, 0, 0)
+        reporte.Close()
+        reporte.Dispose()
 
     End Sub
 
