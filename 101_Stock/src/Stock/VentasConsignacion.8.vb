@@ -163,6 +163,8 @@ Partial Public Class VentasConsignacion
         rptDocument.SetDataSource(Impfactura)
         rptDocument.PrintOptions.PrinterName = printerName
         rptDocument.PrintToPrinter(1, False, 0, 0)
+        rptDocument.Close()
+        rptDocument.Dispose()
     End Sub
 
     Public Function Impfactura() As DataSet
