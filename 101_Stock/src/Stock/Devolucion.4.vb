@@ -319,6 +319,8 @@ Partial Public Class Devolucion
 
         ' This one line prints it automatically.. 
         myReport.PrintToPrinter(1, False, 0, 0)
+        myReport.Close()
+        myReport.Dispose()
 
     End Sub
     Public Function ImpDevolucion() As DataSet
