@@ -227,6 +227,8 @@ Partial Public Class DevolucionFE
                 reporte.PrintOptions.PrinterName = nomImpresora
                 ' One copy, not collated. Zero start and end pages print every page.
                 reporte.PrintToPrinter(1, False, 0, 0)
+                reporte.Close()
+                reporte.Dispose()
             End If
         End If
     End Sub
