@@ -68,6 +68,8 @@ Partial Public Class DevolucionFE
         End Using
         rep.PrintOptions.PrinterName = nomImpresora.Trim
         rep.PrintToPrinter(1, False, 0, 1)
+        rep.Close()
+        rep.Dispose()
     End Sub
     Private Sub btnEnviar_Click(sender As Object, e As EventArgs) Handles btnEnviar.Click
         Dim codDevolucion As Long
