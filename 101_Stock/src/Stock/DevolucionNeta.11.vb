@@ -207,6 +207,8 @@ Partial Public Class DevolucionNeta
 
             crystal.PrintOptions.PrinterName = nomImpresora
             crystal.PrintToPrinter(1, False, 0, 0)
+            crystal.Close()
+            crystal.Dispose()
             x = x + 1
         Loop Until x > 3
 
