@@ -573,6 +573,8 @@ Partial Public Class DevolucionNeta
         FacturaVenta.PrintOptions.PrinterName = printerName
         ' Prints one copy, not collated. Start and end page 0 print all pages.
         FacturaVenta.PrintToPrinter(1, False, 0, 0)
+        FacturaVenta.Close()
+        FacturaVenta.Dispose()
     End Sub
     Private Sub PrintReportEntrega(ByVal printerName As String)
         Dim myPageMargins As PageMargins
@@ -582,6 +584,8 @@ Partial Public Class DevolucionNeta
         ImprimirConstancia.SetDataSource(ImpEntrega())
         ImprimirConstancia.PrintOptions.PrinterName = printerName
         ImprimirConstancia.PrintToPrinter(1, False, 0, 0)
+        ImprimirConstancia.Close()
+        ImprimirConstancia.Dispose()
     End Sub
 
     Private Sub MakeDataStyleDetEntrega()
