@@ -70,6 +70,8 @@ Partial Public Class DevolucionTORVELIX
 
         'Imprime el reporte
         reportDocument.PrintToPrinter(1, False, 0, 0)
+        reportDocument.Close()
+        reportDocument.Dispose()
 
     End Sub
 
