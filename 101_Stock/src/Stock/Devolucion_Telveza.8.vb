@@ -512,6 +512,8 @@ Partial Public Class Devolucion_Telveza
         report.PrintOptions.PrinterName = printerName
         ' Two copies, uncollated; start and end page 0 print every page.
         report.PrintToPrinter(2, False, 0, 0)
+        report.Close()
+        report.Dispose()
 
     End Sub
     Private Sub ImprimirNCElectronica(ByVal CODVENTA As Long)
@@ -543,6 +545,8 @@ Partial Public Class Devolucion_Telveza
         report.PrintOptions.PrinterName = nomImpresora
         ' One copy of every page goes to nomImpresora; this path has no empty-name check.
         report.PrintToPrinter(1, False, 0, 0)
+        report.Close()
+        report.Dispose()
     End Sub
 
     Function Impfactura() As DataSet
