@@ -380,7 +380,7 @@ Partial Public Class Devolucion
             ' A sale with payment mode 1 is credited to the account. Any other mode can only
             ' produce an advance receipt.
             If iCtaCte = 1 Then
-                Dim objFrmMen As frmMensaje = New frmMensaje
+                Using objFrmMen As frmMensaje = New frmMensaje
                 objFrmMen.lblMensaje.Text = "Aplicará esta devolución en Cuenta Corriente"
                 objFrmMen.ShowDialog()
                 If objFrmMen.DialogResult = Windows.Forms.DialogResult.Yes Then
@@ -447,9 +447,10 @@ Partial Public Class Devolucion
                         End If
                     End If
                 End If
+                End Using
 
             Else
-                Dim objFrmMen1 As frmMensaje = New frmMensaje
+                Using objFrmMen1 As frmMensaje = New frmMensaje
                 objFrmMen1.lblMensaje.Text = "Se genera Recibo de Anticipo?"
                 objFrmMen1.ShowDialog()
                 If objFrmMen1.DialogResult = Windows.Forms.DialogResult.Yes Then
@@ -465,6 +466,7 @@ Partial Public Class Devolucion
                         Return False
                     End If
                 End If
+                End Using
             End If
         Else
             Dim objFrmMen As frmMensaje = New frmMensaje
