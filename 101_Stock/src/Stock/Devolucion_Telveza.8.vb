@@ -615,6 +615,7 @@ Partial Public Class Devolucion_Telveza
 
 
                 End If
+                sentmensaje2.Dispose()
             Else
                 Dim sentmensaje3 As New frmMensaje
                 sentmensaje3.lblMensaje.Text = "Se genera Recibo de Anticipo?"
@@ -625,6 +626,7 @@ Partial Public Class Devolucion_Telveza
                     cancelado = calcular
                     aplicaReciboaCuenta(cancelado)
                 End If
+                sentmensaje3.Dispose()
 
             End If
         Else
