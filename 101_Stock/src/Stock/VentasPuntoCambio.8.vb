@@ -177,6 +177,7 @@ Partial Public Class VentasPuntoCambio
                             If precioI < precioventalista Then
                                 Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                                 TxtMoneda4.Text = precioventalista
+                                precioI = precioventalista
                                 TxtMoneda4.Focus()
                             End If
                         End If
