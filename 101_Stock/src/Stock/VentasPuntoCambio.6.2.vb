@@ -337,6 +337,7 @@ Partial Public Class VentasPuntoCambio
                             If precio < precioventalista Then
                                 Mensaje("No puede ingresar precio menor al precio de lista sugerido")
                                 TxtMoneda4.Text = precioventalista
+                                precio = precioventalista
                                 TxtMoneda4.Focus()
                             End If
                         End If
