@@ -656,7 +656,7 @@ Partial Public Class VentasPunto
                         Descuento = (Cantidad * precioU * porcDescuento) / 100
                         Descuento = Math.Round(Descuento, canDecimales)
                         detVentasPunto.Rows(contador)("Descuento") = Descuento
-                        detVentasPunto.Rows(contador)("precioventaneto") = detVentasPunto.Rows(contador)("precioventabruto") - Descuento
+                        detVentasPunto.Rows(contador)("precioventaneto") = detVentasPunto.Rows(contador)("precioventabruto") - Math.Round((precioU * porcDescuento) / 100, canDecimales)
                         Me.MakeTotales()
                     Next
                 End If
