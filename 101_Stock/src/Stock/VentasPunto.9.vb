@@ -104,7 +104,10 @@ Partial Public Class VentasPunto
                 dbIva10 = (totalGra * CDec(TxtMoneda17.Text)) / 100
                 dbIva10 = Math.Round(dbIva10, canDecimales)
 
-                totalIva = Math.Round((totalGra - dbIva10) / 11, 0)
+                totalIva = 0
+                For numfila = 0 To detVentasPunto.Rows.Count - 1
+                    totalIva = totalIva + ((CDec(detVentasPunto.Rows(numfila).Item("Gravada")) - Math.Round((CDec(detVentasPunto.Rows(numfila).Item("Gravada")) * CDec(TxtMoneda17.Text)) / 100, canDecimales)) * CDec(detVentasPunto.Rows(numfila).Item("PorIva"))) / 100
+                Next
                 totalIva = Math.Round(totalIva, canDecimales)
 
             End If
@@ -116,7 +119,11 @@ Partial Public Class VentasPunto
                 dbIva10 = (totalGra * CDec(TxtMoneda17.Text)) / 100
                 dbIva10 = Math.Round(dbIva10, canDecimales)
 
-                totalIva = Math.Round((totalGra - dbIva10) / 11, 0)
+                totalIva = 0
+                For numfila = 0 To detVentasPunto.Rows.Count - 1
+                    totalIva = totalIva + ((CDec(detVentasPunto.Rows(numfila).Item("Gravada")) - Math.Round((CDec(detVentasPunto.Rows(numfila).Item("Gravada")) * CDec(TxtMoneda17.Text)) / 100, canDecimales)) * CDec(detVentasPunto.Rows(numfila).Item("PorIva"))) / (100 + CDec(detVentasPunto.Rows(numfila).Item("PorIva")))
+                Next
+                totalIva = Math.Round(totalIva, 0)
                 totalIva = Math.Round(totalIva, canDecimales)
 
 
