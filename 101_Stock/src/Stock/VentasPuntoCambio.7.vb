@@ -231,10 +231,12 @@ Partial Public Class VentasPuntoCambio
             If Val(TxtMoneda17.Text) > 0 Then
                 Dim auxiva As Decimal = (Gravada * CDec(TxtMoneda17.Text) / 100)
                 auxiva = Math.Round(auxiva, canDecimales)
-                ' The tax is rebuilt from the discounted taxed amount and rounded to whole units
-                ' before the rounding to canDecimales, so any fraction is already gone. Example:
-                ' Gravada 110000 at 10% gives auxiva 11000, then (110000 - 11000) / 11 = 9000.
-                MontoIva = Math.Round(((Gravada - auxiva) / CDec(11)), 0)
+                ' Each row's own rate applies to its taxed amount less the discount. Example:
+                ' Gravada 110000 at 10% with a 10% discount gives (110000 - 11000) * 10 / 100 = 9900.
+                MontoIva = 0
+                For Fila = 0 To detVentasPunto.Rows.Count - 1
+                    MontoIva = MontoIva + ((CDec(detVentasPunto.Rows(Fila).Item("Gravada")) - Math.Round(CDec(detVentasPunto.Rows(Fila).Item("Gravada")) * CDec(TxtMoneda17.Text) / 100, canDecimales)) * CDec(detVentasPunto.Rows(Fila).Item("PorIva"))) / 100
+                Next
                 MontoIva = Math.Round(MontoIva, canDecimales)
             End If
             TxtMoneda11.Text = MontoIva
@@ -243,7 +245,11 @@ Partial Public Class VentasPuntoCambio
             If Val(TxtMoneda17.Text) > 0 Then
                 Dim auxiva As Decimal = (Gravada * CDec(TxtMoneda17.Text) / 100)
                 auxiva = Math.Round(auxiva, canDecimales)
-                MontoIva = Math.Round(((Gravada - auxiva) / CDec(11)), 0)
+                MontoIva = 0
+                For Fila = 0 To detVentasPunto.Rows.Count - 1
+                    MontoIva = MontoIva + ((CDec(detVentasPunto.Rows(Fila).Item("Gravada")) - Math.Round(CDec(detVentasPunto.Rows(Fila).Item("Gravada")) * CDec(TxtMoneda17.Text) / 100, canDecimales)) * CDec(detVentasPunto.Rows(Fila).Item("PorIva"))) / (100 + CDec(detVentasPunto.Rows(Fila).Item("PorIva")))
+                Next
+                MontoIva = Math.Round(MontoIva, 0)
                 MontoIva = Math.Round(MontoIva, canDecimales)
             End If
             MontoIva = Math.Round(MontoIva, canDecimales)
