@@ -286,7 +286,11 @@ Partial Public Class VentasPuntoCopia
                 Dim TotalDescuentoIva As Decimal
                 TotalDescuentoIva = (tBruto * CDec(TxtMoneda17.Text)) / 100
                 TotalDescuentoIva = Math.Round(TotalDescuentoIva, canDecimales)
-                tIva = Math.Round((tBruto - TotalDescuentoIva) / 11, 0)
+                tIva = 0
+                For cantRecorrido = 0 To detVentasPunto.Rows.Count - 1
+                    tIva = tIva + ((CDec(detVentasPunto.Rows(cantRecorrido).Item("Gravada")) - Math.Round((CDec(detVentasPunto.Rows(cantRecorrido).Item("Gravada")) * CDec(TxtMoneda17.Text)) / 100, canDecimales)) * CDec(detVentasPunto.Rows(cantRecorrido).Item("PorIva"))) / (100 + CDec(detVentasPunto.Rows(cantRecorrido).Item("PorIva")))
+                Next
+                tIva = Math.Round(tIva, 0)
                 tIva = Math.Round(tIva, canDecimales)
             End If
             tIva = Math.Round(tIva, canDecimales)
