@@ -493,15 +493,17 @@ Partial Public Class VentasTigre
                         codprod = detVentas.Rows(i)("codproducto")
                         codestadel = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", codprod, EmpCodigo, True)
                         codestado = sentFuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", codestadel, EmpCodigo, True)
-                        ' Any line whose product state is "OFE" forbids a nonzero discount. The
-                        ' loop stops at that line, and lines before it keep the discount already
-                        ' written to them.
+                        ' Any line whose product state is "OFE" forbids a nonzero discount, so
+                        ' every line is then written with no discount.
                         If codestado = "OFE" Then
                             If porcen > 0 Then
                                 vuelta = False
+                                porcen = 0
                                 Exit For
                             End If
                         End If
+                    Next
+                    For i = 0 To cant
                         cantidad = detVentas.Rows(i)("cantidad")
                         precio = detVentas.Rows(i)("precioventabruto")
                         descuento_uni = (precio * porcen) / 100
@@ -526,8 +528,7 @@ Partial Public Class VentasTigre
                             detVentas.Rows(i)("iva") = iva
 
                         End If
-                        ' Totals are recalculated after every line, so they stay in step even if
-                        ' the loop stops early.
+                        ' Totals are recalculated after every line.
                         MakeTotales()
                     Next
                     If vuelta = False Then
