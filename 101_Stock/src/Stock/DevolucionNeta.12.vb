@@ -299,10 +299,13 @@ Partial Public Class DevolucionNeta
                         ' so an existing discount can still be cleared.
                         If porcen > 0 Then
                             puedodescontar = False
+                            porcen = 0
                             Exit For
 
                         End If
                     End If
+                Next
+                For contador = 0 To detDevolucion.Rows.Count - 1
 
                     cantidad = detDevolucion.Rows(contador).Item("cantidad")
                     precioventa = detDevolucion.Rows(contador).Item("precioventabruto")
