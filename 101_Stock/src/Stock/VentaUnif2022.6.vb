@@ -348,9 +348,12 @@ Partial Public Class VentaUnif2022 : Inherits System.Windows.Forms.Form
                 ' every row.
                 If porcen > 0 Then
                     validar = False
+                    porcen = 0
                     Exit For
                 End If
             End If
+        Next
+        For i = 0 To detVentas.Rows.Count - 1
 
             Pdescuento = CType(detVentas.Rows(i)("PorDesc"), Decimal)
             pvb = porcen
