@@ -76,6 +76,16 @@ Partial Public Class VentasCaja
         If detVentas.Rows.Count > 0 Then
             ok = True
             For linea = 0 To detVentas.Rows.Count - 1
+                codestadoproducto = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", CStr(detVentas.Rows(linea).Item("codproducto")), CStr(Principal.EmpCodigo))
+                'Chequear que si el producto incluye oferta no pueda aplicar descuentos...
+                ' An offer product with any discount above 0 leaves every line without discount.
+                If porcen > 0 And sentFuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", CStr(codestadoproducto), Principal.EmpCodigo) = "OFE" Then
+                    ok = False
+                    porcen = 0
+                    Exit For
+                End If
+            Next
+            For linea = 0 To detVentas.Rows.Count - 1
                 codproducto = detVentas.Rows(linea).Item("codproducto")
 
                 codestadoproducto = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODPRODUCTO", CStr(codproducto), CStr(Principal.EmpCodigo))
@@ -108,16 +118,6 @@ Partial Public Class VentasCaja
 
                 End If
 
-                'Chequear que si el producto incluye oferta no pueda aplicar descuentos...
-                If sentFuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", CStr(codestadoproducto), Principal.EmpCodigo) = "OFE" Then
-                    ' An offer product with any discount above 0 stops the loop at once. Lines
-                    ' before it keep the values already written, and this line and the later ones
-                    ' are left untouched. The message below then clears the discount.
-                    If porcen > 0 Then
-                        ok = False
-                        Exit For
-                    End If
-                End If
 
                 ' When the new invoice price equals the price held in precio, the line keeps that
                 ' price as its gross price and the loop goes on.
@@ -206,9 +206,13 @@ Partial Public Class VentasCaja
                 If sentFuncion.Descripcion_Tabla("NUMESTADOPRODUCTO", "ESTADOPRODUCTO", "CODESTADOPRODUCTO", CStr(codestadoproducto), Principal.EmpCodigo) = "OFE" Then
                     If porcen > 0 Then
                         ok = False
+                        porcen = 0
                         Exit For
                     End If
                 End If
+            Next
+            For linea = 0 To detVentas.Rows.Count - 1
+                codproducto = detVentas.Rows(linea).Item("codproducto")
 
                 SugerirPrecio(codproducto, listaprecio)
 
