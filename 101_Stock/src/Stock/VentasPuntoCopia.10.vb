@@ -336,7 +336,7 @@ Partial Public Class VentasPuntoCopia
                         If detPrecio.Rows(i)("codtipocliente") = codtipocliente And detPrecio.Rows(i)("codmoneda") = TextBox16.Tag Then
                             cotizacionCto = TxtMoneda1.Text
                             cotizacion = TxtMoneda24.Text
-                            txtPrecio.Text = PrecioNormal * cotizacion / cotizacionCto
+                            txtPrecio.Text = Math.Round((PrecioNormal * cotizacion) / cotizacionCto, CanDecimales)
                             PrecioLista = txtPrecio.Text
                             ind = 5
                         End If
