@@ -129,20 +129,6 @@ Partial Public Class VentasNetas
 
         If TextBox11.Text = 1 Then
             GravadasDescuento = (Gravadas - Iva)
-            If TxtMoneda17.Text = 0 Then
-
-                ' This gives the same 10% share as the line above, but on the taxed total before
-                ' discount. For example, 110 / 1.1 * 10 / 100 = 10.
-                Iva = Math.Round(CDbl(Gravadas) / 1.1 * 10 / 100, canDecimales)
-                GravadasDescuento = Gravadas - Iva
-
-
-                doubleoxDescuento = Iva
-                doubleoxDescuento = doubleoxDescuento.Replace(".", "")
-                doubleoxDescuento = doubleoxDescuento.Replace(",", ".")
-                TxtMoneda11.Tag = doubleoxDescuento
-
-            End If
 
         Else
             GravadasDescuento = Gravadas
