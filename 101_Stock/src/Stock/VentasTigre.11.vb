@@ -126,11 +126,9 @@ Partial Public Class VentasTigre
         TxtMoneda11.Text = iva5
         TxtMoneda11.TextoSQL(TxtMoneda11.Text)
 
-        If gravada <> 0 Then
-            ' Recomputes IVA as the 10% share already inside the discounted taxed amount: 110000 -
-            ' 110000 / 1.1 = 10000. Only the Tag takes this value; the visible text keeps iva5.
-            Iva = sentFuncion.Ajuste(((gravada - descuento) - ((gravada - descuento) / 1.1)), canDecimales)
-        End If
+        ' The Tag takes the IVA summed from the lines at their own rates; the visible text keeps
+        ' iva5.
+        Iva = sentFuncion.Ajuste(Iva, canDecimales)
         Dim txtiva As String = Iva
         ' Tag holds the SQL form of the number and relies on a comma-decimal culture: "10000,5"
         ' becomes "10000.5".
@@ -143,16 +141,6 @@ Partial Public Class VentasTigre
         ' TxtMoneda8.Tag is gravada minus IVA.
         If TextBox11.Text = 1 Then
             totalg10 = gravada - Iva
-            If TxtMoneda17.Text = 0 Then
-                ' With TxtMoneda17 at 0 the IVA ignores the discount: gravada 110000 gives 110000
-                ' / 1.1 * 10 / 100 = 10000 and a net base of 100000.
-                Iva = System.Math.Round((((CDbl(gravada) / 1.1) * 10) / 100), canDecimales)
-                totalg10 = gravada - Iva
-                txtiva = Iva
-                txtiva = txtiva.Replace(".", "")
-                txtiva = txtiva.Replace(",", ".")
-                TxtMoneda11.Tag = txtiva
-            End If
         Else
             totalg10 = gravada
         End If
