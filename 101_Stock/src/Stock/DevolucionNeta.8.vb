@@ -360,11 +360,8 @@ Partial Public Class DevolucionNeta
         TxtMoneda7.Text = exenta
         TxtMoneda7.TextoSQL(TxtMoneda7.Text)
 
-        If gravadaBruta <> 0 Then
-            ' Extracts VAT included at 10 percent from the taxed gross minus discount, e.g. 11000
-            ' gives 11000 - 10000 = 1000. With no taxed gross, the summed row Iva is kept.
-            iva = sentFuncion.Ajuste((gravadaBruta - descuento) - ((gravadaBruta - descuento) / 1.1), candecimales)
-        End If
+        ' The VAT is the rows' Iva summed at their own rates.
+        iva = sentFuncion.Ajuste(iva, candecimales)
         bruto = gravadaBruta - iva
 
         TxtMoneda8.Text = bruto
