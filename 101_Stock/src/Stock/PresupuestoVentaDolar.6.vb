@@ -375,10 +375,7 @@ Partial Public Class PresupuestoVentaDolar
         End If
         ivatotal = sentFuncion.Ajuste(ivatotal, canDecimales)
 
-        ' VAT is backed out of the discounted taxed total as if prices include 10%. With total 110
-        ' and no discount, 110 - 110 / 1.1 = 10. This value goes only to the Tag; the Text set
-        ' above is kept.
-        ivatotal = sentFuncion.Ajuste((total - Descuento) - (total - Descuento) / 1.1, Me.canDecimales)
+        ' The Tag takes the rows' VAT summed at their own rates; the Text set above is kept.
         Dim vivatotal As String = CStr(ivatotal)
         ' Turns the culture-formatted number into dot-decimal form for the Tag, so "1.234,56"
         ' becomes "1234.56". It relies on a comma decimal mark and dot grouping.
@@ -388,19 +385,9 @@ Partial Public Class PresupuestoVentaDolar
 
 
         ' When TextBox11 is 1, the taxed total is treated as VAT-inclusive, so gravt = total -
-        ' ivatotal. When TxtMoneda17 is 0, VAT is recomputed on the undiscounted total: 110 / 1.1
-        ' * 10 / 100 = 10, so gravt is 100.
+        ' ivatotal.
         If CDbl(Me.TextBox11.Text) = 1 Then
             gravt = total - ivatotal
-            If CDbl(Me.TxtMoneda17.Text) = 0 Then
-                ivatotal = Math.Round((total / 1.1 * 10 / 100), canDecimales)
-                gravt = total - ivatotal
-
-                vivatotal = CStr(ivatotal)
-                vivatotal = vivatotal.Replace(".", "") : vivatotal = vivatotal.Replace(",", ".")
-                Me.TxtMoneda11.Tag = vivatotal
-
-            End If
         Else
             gravt = total
 
