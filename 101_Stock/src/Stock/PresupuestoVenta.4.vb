@@ -349,15 +349,6 @@ Partial Public Class PresupuestoVenta
 
             ' The net taxed amount is Gravada minus VAT. It is stored in TxtMoneda8.Tag below.
             numaux = Gravada - iva 'PRECIO CON IVA
-            If TxtMoneda17.Text = 0 Then
-                'CODCONTRIBUYENTE
-                iva = Math.Round((Gravada / 1.1 * 10) / 100, canDecimales) ' 100% -> X
-                numaux = Gravada - iva
-                Dim h As String = iva
-                h = h.Replace(".", "")
-                h = h.Replace(",", ".")
-                TxtMoneda11.Tag = h
-            End If
         Else
             numaux = Gravada
         End If
