@@ -144,11 +144,6 @@ Partial Public Class PresupuestoVentaDolarNeto
         End If
         totaliva = sentFuncion.Ajuste_Porque_El_De_Arria_No_Funciona_Para_Dolares(totaliva, canDecimales)
 
-        ' This takes the VAT already inside a 10%-inclusive amount, after discounts. For example,
-        ' gravadas 330 and discounts 110 give 220 - 200 = 20. 1.1 is a Double literal, so this
-        ' part is worked out in Double before rounding.
-        totaliva = sentFuncion.Ajuste_Porque_El_De_Arria_No_Funciona_Para_Dolares((TotalGravadas - Descuentos) - (((TotalGravadas - Descuentos) / 1.1)), canDecimales)
-
         Dim strIva As String
         strIva = totaliva
         ' This relies on the current culture writing a comma as the decimal separator. Any dots
@@ -168,18 +163,6 @@ Partial Public Class PresupuestoVentaDolarNeto
         ' value keeps the full gravadas as the base.
         If CDbl(TextBox11.Text) = 1 Then
             IvaGrav = TotalGravadas - totaliva
-            'limpiamos tambien el tag 
-            If CDbl(TxtMoneda17.Text) = 0 Then
-                ' This VAT ignores discounts: 220 gives 220 / 1.1 = 200, then 200 * 10 / 100 = 20,
-                ' leaving a base of 200. Only the tag takes this figure; the box text keeps the
-                ' discounted VAT set above.
-                totaliva = Math.Round(((TotalGravadas / 1.1) * 10) / 100, canDecimales)
-                IvaGrav = TotalGravadas - totaliva
-                strIva = totaliva
-                strIva = strIva.Replace(".", "")
-                strIva = strIva.Replace(",", ".")
-                TxtMoneda11.Tag = strIva
-            End If
         Else
             ' Here the base is the full gravadas, with no VAT taken out.
             IvaGrav = TotalGravadas
