@@ -292,8 +292,8 @@ Partial Public Class VentasPuntoCopia
         ' Each pass scans every price row with a looser rule. Pass 1 needs client type, sale
         ' currency (TextBox6) and priority (TextBox14). Pass 2 needs client type and currency.
         ' Passes 3 and 4 need the currencies in TextBox15 or TextBox16, converted by rate. Pass 5
-        ' takes any row of the client type. A match sets ind to 5, so the loop ends after this
-        ' scan. Later rows in the same scan are then tested as pass 5 and can replace the price.
+        ' takes any row of the client type. A match sets ind to 5 and leaves the scan, so later
+        ' rows can't replace the price through pass 5.
         Do
             For i = 0 To detPrecio.Rows.Count - 1
                 codmoneda = detPrecio.Rows(i)("codmoneda")
@@ -313,6 +313,7 @@ Partial Public Class VentasPuntoCopia
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             PrecioLista = txtPrecio.Text
                             ind = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i)("codtipocliente") = codtipocliente And detPrecio.Rows(i)("codmoneda") = TextBox6.Tag Then
@@ -320,6 +321,7 @@ Partial Public Class VentasPuntoCopia
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             PrecioLista = txtPrecio.Text
                             ind = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i)("codtipocliente") = codtipocliente And detPrecio.Rows(i)("codmoneda") = TextBox15.Tag Then
@@ -331,6 +333,7 @@ Partial Public Class VentasPuntoCopia
                             ' canDecimales.
                             txtPrecio.Text = Math.Round((PrecioNormal * cotizacion) / cotizacionCto, CanDecimales)
                             ind = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i)("codtipocliente") = codtipocliente And detPrecio.Rows(i)("codmoneda") = TextBox16.Tag Then
@@ -339,6 +342,7 @@ Partial Public Class VentasPuntoCopia
                             txtPrecio.Text = Math.Round((PrecioNormal * cotizacion) / cotizacionCto, CanDecimales)
                             PrecioLista = txtPrecio.Text
                             ind = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(i)("codtipocliente") = codtipocliente Then
