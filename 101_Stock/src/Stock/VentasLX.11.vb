@@ -77,7 +77,7 @@ Partial Public Class VentasLX
             CobranzasRow = detCobranza.NewRow
             CobranzasRow("Lin") = longitud
             detCobranza.Rows.Add(CobranzasRow)
-            detCobranza.Rows(longitud - 1)("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(longitud - 1)("Cuota") = IIf(TxtMoneda16.Text = "", longitud, TxtMoneda16.Text)
             detCobranza.Rows(longitud - 1)("Importe") = TxtMoneda13.Text
             detCobranza.Rows(longitud - 1)("Vencimiento") = TextBox25.Text
 
