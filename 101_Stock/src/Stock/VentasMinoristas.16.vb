@@ -326,7 +326,7 @@ Partial Public Class VentasMinoristas
             newrowDet = detCobranza.NewRow()
             newrowDet("Lin") = CountDet
             detCobranza.Rows.Add(newrowDet)
-            detCobranza.Rows(CountDet - 1)("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(CountDet - 1)("Cuota") = IIf(TxtMoneda16.Text = "", CountDet, TxtMoneda16.Text)
             detCobranza.Rows(CountDet - 1)("Vencimiento") = TextBox25.Text
             detCobranza.Rows(CountDet - 1)("Importe") = TxtMoneda13.Text
         End If
