@@ -338,7 +338,7 @@ Partial Public Class VentasMinoristas2
             dr("Lin") = rowid
             detCobranza.Rows.Add(dr)
 
-            detCobranza.Rows(rowid - 1)("Cuota") = TxtMoneda16.Text()
+            detCobranza.Rows(rowid - 1)("Cuota") = IIf(TxtMoneda16.Text() = "", rowid, TxtMoneda16.Text())
             detCobranza.Rows(rowid - 1)("Vencimiento") = TextBox25.Text
             detCobranza.Rows(rowid - 1)("Importe") = TxtMoneda13.Text
 
