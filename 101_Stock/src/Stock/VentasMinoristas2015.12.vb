@@ -107,7 +107,7 @@ Partial Public Class VentasMinoristas2015
             Dr = detCobranza.NewRow()
             Dr("Lin") = LinNum
             detCobranza.Rows.Add(Dr)
-            detCobranza.Rows(LinNum - 1)("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(LinNum - 1)("Cuota") = IIf(TxtMoneda16.Text = "", LinNum, TxtMoneda16.Text)
             detCobranza.Rows(LinNum - 1)("Vencimiento") = TextBox25.Text
             detCobranza.Rows(LinNum - 1)("Importe") = TxtMoneda13.Text
         End If
