@@ -341,7 +341,7 @@ Partial Public Class VentasMayorista
             fila("Lin") = nrolinea
             detCobranza.Rows.Add(fila)
 
-            detCobranza.Rows(nrolinea - 1).Item("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(nrolinea - 1).Item("Cuota") = IIf(TxtMoneda16.Text = "", nrolinea, TxtMoneda16.Text)
             detCobranza.Rows(nrolinea - 1).Item("Importe") = TxtMoneda13.Text
             detCobranza.Rows(nrolinea - 1).Item("Vencimiento") = TextBox25.Text
 
