@@ -603,7 +603,7 @@ Partial Public Class VentasMayoristas
             detCobranza.Rows.Add(dRow)
             ' The new row is last, at index ultimafila - 1, as long as the table holds no deleted
             ' rows.
-            detCobranza.Rows(ultimafila - 1).Item("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(ultimafila - 1).Item("Cuota") = IIf(TxtMoneda16.Text = "", ultimafila, TxtMoneda16.Text)
             detCobranza.Rows(ultimafila - 1).Item("Vencimiento") = TextBox25.Text
             detCobranza.Rows(ultimafila - 1).Item("Importe") = TxtMoneda13.Text
         End If
