@@ -440,7 +440,7 @@ Partial Public Class VentasFarmacia
             dr1 = detCobranza.NewRow()
             dr1("Lin") = rows
             detCobranza.Rows.Add(dr1)
-            detCobranza.Rows(rows - 1)("Cuota") = Me.TxtMoneda16.Text
+            detCobranza.Rows(rows - 1)("Cuota") = IIf(Me.TxtMoneda16.Text = "", rows, Me.TxtMoneda16.Text)
             detCobranza.Rows(rows - 1)("Importe") = Me.TxtMoneda13.Text
             detCobranza.Rows(rows - 1)("Vencimiento") = Me.TextBox25.Text
         End If
