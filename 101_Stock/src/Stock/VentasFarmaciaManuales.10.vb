@@ -459,7 +459,7 @@ Partial Public Class VentasFarmaciaManuales
             'llena la fila
             detCobranza.Rows.Add(rowCobranza)
             'guarda los datos de la fila detalle en el la tabla detCobranza
-            detCobranza.Rows(li - 1).Item("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(li - 1).Item("Cuota") = IIf(TxtMoneda16.Text = "", li, TxtMoneda16.Text)
             detCobranza.Rows(li - 1).Item("Importe") = TxtMoneda13.Text
             detCobranza.Rows(li - 1).Item("Vencimiento") = TextBox25.Text
         End If
