@@ -352,7 +352,7 @@ Partial Public Class VentasManual
             nwdetalle = detCobranza.NewRow
             nwdetalle("Lin") = linea_sec
             detCobranza.Rows.Add(nwdetalle)
-            detCobranza.Rows(linea_sec - 1)("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(linea_sec - 1)("Cuota") = IIf(TxtMoneda16.Text = "", linea_sec, TxtMoneda16.Text)
             detCobranza.Rows(linea_sec - 1)("Importe") = TxtMoneda13.Text
             detCobranza.Rows(linea_sec - 1)("Vencimiento") = TextBox25.Text
         End If
