@@ -37,7 +37,7 @@ Partial Public Class VentasCobro
             dRow = detCobranza.NewRow()
             dRow.Item("Lin") = dDactual
             detCobranza.Rows.Add(dRow)
-            detCobranza.Rows(dDactual - 1).Item("Cuota") = CStr(TxtMoneda16.Text)
+            detCobranza.Rows(dDactual - 1).Item("Cuota") = IIf(TxtMoneda16.Text = "", dDactual, CStr(TxtMoneda16.Text))
             detCobranza.Rows(dDactual - 1).Item("Importe") = CStr(TxtMoneda13.Text)
             detCobranza.Rows(dDactual - 1).Item("Vencimiento") = CStr(TextBox25.Text)
         End If
