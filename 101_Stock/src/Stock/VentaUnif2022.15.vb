@@ -433,7 +433,7 @@ Partial Public Class VentaUnif2022
             Dim dr2 As DataRow = detCobranza.NewRow
             dr2("Lin") = Lin
             detCobranza.Rows.Add(dr2)
-            detCobranza.Rows(Lin - 1)("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(Lin - 1)("Cuota") = IIf(TxtMoneda16.Text = "", Lin, TxtMoneda16.Text)
             detCobranza.Rows(Lin - 1)("Importe") = TxtMoneda13.Text
             detCobranza.Rows(Lin - 1)("Vencimiento") = TextBox25.Text
 
