@@ -536,7 +536,7 @@ Partial Public Class VentasActivoFijoFE
             row2("Lin") = NewRows
             detCobranza.Rows.Add(row2)
 
-            detCobranza.Rows(NewRows - 1)("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(NewRows - 1)("Cuota") = IIf(TxtMoneda16.Text = "", NewRows, TxtMoneda16.Text)
             detCobranza.Rows(NewRows - 1)("Importe") = TxtMoneda13.Text
             detCobranza.Rows(NewRows - 1)("Vencimiento") = TextBox25.Text
         End If
