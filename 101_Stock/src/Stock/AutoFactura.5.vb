@@ -316,7 +316,7 @@ Partial Public Class AutoFactura
             NuevaFila.Item("Lin") = Linea
             detPaganza.Rows.Add(NuevaFila)
 
-            detPaganza.Rows(Linea - 1).Item("Cuota") = TxtMoneda16.Text
+            detPaganza.Rows(Linea - 1).Item("Cuota") = IIf(TxtMoneda16.Text = "", Linea, TxtMoneda16.Text)
             detPaganza.Rows(Linea - 1).Item("Importe") = TxtMoneda13.Text
             detPaganza.Rows(Linea - 1).Item("Vencimiento") = TextBox25.Text
 
