@@ -245,7 +245,7 @@ Partial Public Class CompraCOPIA
 
             row("Lin") = Lin
             detPaganza.Rows.Add(row)
-            detPaganza.Rows(Lin - 1).Item("Cuota") = TxtMoneda16.Text
+            detPaganza.Rows(Lin - 1).Item("Cuota") = IIf(TxtMoneda16.Text = "", Lin, TxtMoneda16.Text)
             detPaganza.Rows(Lin - 1).Item("Importe") = TxtMoneda13.Text
             detPaganza.Rows(Lin - 1).Item("Vencimiento") = TextBox25.Text
         End If
