@@ -216,7 +216,7 @@ Namespace Stock
                 fila2 = detPaganza.NewRow()
                 fila2("Lin") = NroLinea
                 detPaganza.Rows.Add(fila2)
-                detPaganza.Rows((NroLinea - 1))("Cuota") = TxtMoneda16.Text
+                detPaganza.Rows((NroLinea - 1))("Cuota") = IIf(TxtMoneda16.Text = "", NroLinea, TxtMoneda16.Text)
                 detPaganza.Rows((NroLinea - 1))("Importe") = TxtMoneda13.Text
                 detPaganza.Rows((NroLinea - 1))("Vencimiento") = TextBox25.Text
             End If
