@@ -197,7 +197,7 @@ Partial Public Class CompraCOPIAVerificacion
             Fila = detPaganza.NewRow
             Fila.Item("Lin") = cantidad
             detPaganza.Rows.Add(Fila)
-            detPaganza.Rows(cantidad - 1).Item("Cuota") = TxtMoneda16.Text
+            detPaganza.Rows(cantidad - 1).Item("Cuota") = IIf(TxtMoneda16.Text = "", cantidad, TxtMoneda16.Text)
             detPaganza.Rows(cantidad - 1).Item("Importe") = TxtMoneda13.Text
             detPaganza.Rows(cantidad - 1).Item("Vencimiento") = TextBox25.Text
         End If
