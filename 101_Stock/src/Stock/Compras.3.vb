@@ -121,7 +121,7 @@ Namespace stock
                 row.Item("Lin") = longitud 'llenamos la primera columna'
                 detPaganza.Rows.Add(row) 'y por último lo añadimos a la tabla
 
-                detPaganza.Rows(longitud - 1).Item("Cuota") = TxtMoneda16.Text
+                detPaganza.Rows(longitud - 1).Item("Cuota") = IIf(TxtMoneda16.Text = "", longitud, TxtMoneda16.Text)
                 detPaganza.Rows(longitud - 1).Item("Importe") = TxtMoneda13.Text
                 detPaganza.Rows(longitud - 1).Item("Vencimiento") = TextBox25.Text
 
