@@ -166,7 +166,7 @@ Partial Public Class Debitos
             row2 = detCobranza.NewRow
             row2("Lin") = op
             detCobranza.Rows.Add(row2)
-            detCobranza.Rows(op - 1)("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(op - 1)("Cuota") = IIf(TxtMoneda16.Text = "", op, TxtMoneda16.Text)
             detCobranza.Rows(op - 1)("Importe") = TxtMoneda13.Text
             detCobranza.Rows(op - 1)("Vencimiento") = TextBox25.Text
         End If
