@@ -496,7 +496,7 @@ Partial Public Class Debitos2
             fila2 = detCobranza.NewRow()
             fila2.Item("Lin") = nrofila2
             detCobranza.Rows.Add(fila2)
-            detCobranza.Rows(nrofila2 - 1).Item("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(nrofila2 - 1).Item("Cuota") = IIf(TxtMoneda16.Text = "", nrofila2, TxtMoneda16.Text)
             detCobranza.Rows(nrofila2 - 1).Item("Importe") = TxtMoneda13.Text
             detCobranza.Rows(nrofila2 - 1).Item("Vencimiento") = TextBox25.Text
 
