@@ -273,7 +273,7 @@ Partial Public Class DebitosClientes
             aux = detcobranza.NewRow
             aux("Lin") = Nitem
             detcobranza.Rows.Add(aux)
-            detcobranza.Rows(Nitem - 1).Item("Cuota") = TxtMoneda16.Text
+            detcobranza.Rows(Nitem - 1).Item("Cuota") = IIf(TxtMoneda16.Text = "", Nitem, TxtMoneda16.Text)
             detcobranza.Rows(Nitem - 1).Item("Importe") = TxtMoneda13.Text
             detcobranza.Rows(Nitem - 1).Item("Vencimiento") = TextBox25.Text
         End If
