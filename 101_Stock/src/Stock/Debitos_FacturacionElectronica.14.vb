@@ -449,7 +449,7 @@ Partial Public Class Debitos_FacturacionElectronica
             detCobranza.Rows.Add(dir)
 
 
-            detCobranza.Rows(i - 1).Item("Cuota") = TxtMoneda16.Text
+            detCobranza.Rows(i - 1).Item("Cuota") = IIf(TxtMoneda16.Text = "", i, TxtMoneda16.Text)
             detCobranza.Rows(i - 1).Item("Importe") = TxtMoneda13.Text
             detCobranza.Rows(i - 1).Item("Vencimiento") = TextBox25.Text
 
