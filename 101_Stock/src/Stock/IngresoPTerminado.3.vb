@@ -302,7 +302,7 @@ Partial Public Class IngresoPTerminado
             ''----------------------------------------------
             r2("Lin") = lin2
             detPaganza.Rows.Add(r2)
-            detPaganza.Rows(lin2 - 1)("Cuota") = TxtMoneda16.Text
+            detPaganza.Rows(lin2 - 1)("Cuota") = IIf(TxtMoneda16.Text = "", lin2, TxtMoneda16.Text)
             detPaganza.Rows(lin2 - 1)("Importe") = TxtMoneda13.Text
             detPaganza.Rows(lin2 - 1)("Vencimiento") = TextBox25.Text
         End If
