@@ -367,9 +367,9 @@ Partial Public Class VentasConsignacion
     Private Function MakeDataSetCobranza()
 
 
-        ' Converting text to numbers throws on empty or non-numeric input, before the table is
-        ' touched.
-        Dim VCUOTA As Long = TxtMoneda16.Text
+        ' Converting the amount throws on empty or non-numeric input, before the table is
+        ' touched. An empty instalment number (its box is read-only) takes its line below.
+        Dim VCUOTA As Long = Val(TxtMoneda16.Text)
         Dim VIMPORTE As Decimal = TxtMoneda13.Text
 
         ' The table can belong to only one DataSet, and adding it twice throws, so it is added
@@ -396,7 +396,7 @@ Partial Public Class VentasConsignacion
             myNewRow2 = detcobranza.NewRow()
             myNewRow2("Lin") = nLin
             detcobranza.Rows.Add(myNewRow2)
-            detcobranza.Rows(nLin - 1)("Cuota") = TxtMoneda16.Text
+            detcobranza.Rows(nLin - 1)("Cuota") = IIf(TxtMoneda16.Text = "", nLin, TxtMoneda16.Text)
             detcobranza.Rows(nLin - 1)("Importe") = TxtMoneda13.Text
             detcobranza.Rows(nLin - 1)("Vencimiento") = TextBox25.Text
 
@@ -465,8 +465,8 @@ Partial Public Class VentasConsignacion
     End Function
 
     Private Function agregarNuevaCuota()
-        ' Amount and due date are required. The instalment number is checked only by the
-        ' conversion in MakeDataSetCobranza.
+        ' Amount and due date are required. An empty instalment number takes its line in
+        ' MakeDataSetCobranza.
         If TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota")
             TxtMoneda13.Focus()
