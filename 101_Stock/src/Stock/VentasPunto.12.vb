@@ -736,8 +736,8 @@ Partial Public Class VentasPunto
         TxtMoneda27.TextoSQL(TxtMoneda27.Text)
         Label37.Text = TxtMoneda27.Text
 
-        ' A non-negative change means nothing is owed, so the difference is cleared.
-        If vuelto >= 0 Then
+        ' A non-positive difference means nothing is owed, so the difference is cleared.
+        If diferencia <= 0 Then
             diferencia = 0
         End If
 
