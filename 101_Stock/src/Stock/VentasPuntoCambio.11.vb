@@ -104,7 +104,7 @@ Partial Public Class VentasPuntoCambio
         Label37.Text = TxtMoneda27.Text
 
         'Añadido 01/04/2016
-        If vuelto >= 0 Then
+        If diferencia <= 0 Then
             diferencia = 0
         End If
     End Sub
