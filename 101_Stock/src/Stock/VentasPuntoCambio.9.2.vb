@@ -208,10 +208,10 @@ Partial Public Class VentasPuntoCambio
         TxtMoneda27.TextoSQL(TxtMoneda27.Text)
         Label37.Text = TxtMoneda27.Text
 
-        ' diferencia keeps the amount still owed only while vuelto is negative. Example: total
+        ' diferencia keeps the amount still owed while it is positive. Example: total
         ' 1000 and received 800 give vuelto -200 and diferencia 200. Received 1200 gives vuelto
-        ' 200 and diferencia 0. In the zero-change branch diferencia always ends at 0.
-        If vuelto >= 0 Then
+        ' 200 and diferencia 0.
+        If diferencia <= 0 Then
             diferencia = 0
         End If
     End Sub
