@@ -270,7 +270,7 @@ Partial Public Class VentasPuntoCopia
         TxtMoneda27.Text = vuelto
         TxtMoneda27.TextoSQL(TxtMoneda27.Text)
         Label37.Text = TxtMoneda27.Text
-        If vuelto >= 0 Then
+        If diferencia <= 0 Then
             diferencia = 0
         End If
     End Sub
