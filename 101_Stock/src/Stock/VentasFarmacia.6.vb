@@ -301,6 +301,13 @@ Partial Public Class VentasFarmacia
 
         cuentacuota = 0
         CargaFacturaCobrar()
+        If cuentacuota > 0 Then
+            RadioButton1.Checked = False
+            RadioButton2.Checked = True
+        Else
+            RadioButton1.Checked = True
+            RadioButton2.Checked = False
+        End If
         If RadioButton1.Checked = True Then
             Dim CodIngreso As String = funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & Val(TextBox1.Text) & "----", "", EmpCodigo)
             If CodIngreso > 0 Then
@@ -309,13 +316,6 @@ Partial Public Class VentasFarmacia
             Else
                 limpiarFormaCobro()
             End If
-        End If
-        If cuentacuota > 0 Then
-            RadioButton1.Checked = False
-            RadioButton2.Checked = True
-        Else
-            RadioButton1.Checked = True
-            RadioButton2.Checked = False
         End If
 
         IvaPredeterminado()
