@@ -250,7 +250,7 @@ Partial Public Class VentasTigre
             If TextBox3.Text <> "CON" And TextBox3.Text <> "CRE" And
                     TextBox3.Text <> "CO01" And TextBox3.Text <> "CR01" And
                TextBox3.Text <> "CO1" And TextBox3.Text <> "BCO" And TextBox3.Text <> "CR1" And
-               TextBox3.Text <> "BCON" And TextBox3.Text <> "BCRE" Then
+               TextBox3.Text <> "BCON" And TextBox3.Text <> "BCRE" And TextBox3.Text <> "BCR" Then
                 Mensaje("Solo puede ingresar los tipos de comprobante CON o CRE !!!")
                 TextBox3.Tag = 0
                 TextBox3.Text = ""
