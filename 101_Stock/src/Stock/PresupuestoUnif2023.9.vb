@@ -74,7 +74,7 @@ Partial Public Class PresupuestoUnif2023
                 TextBox11.Text = 0
             End If
         Else
-            If cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod." Then
+            If cmdGrabar.Enabled And (cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod.") Then
                 If detPresupuestoVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
@@ -92,7 +92,7 @@ Partial Public Class PresupuestoUnif2023
                 TextBox11.Text = 1
             End If
         Else
-            If cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod." Then
+            If cmdGrabar.Enabled And (cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod.") Then
                 If detPresupuestoVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
