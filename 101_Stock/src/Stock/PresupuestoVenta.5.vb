@@ -493,7 +493,7 @@ Partial Public Class PresupuestoVenta
                 TextBox11.Text = 0
             End If
         Else
-            If Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod." Then
+            If Me.cmdGrabar.Enabled And (Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod.") Then
                 filas = detPresupuestoVentas.Rows.Count
                 If filas > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
@@ -512,7 +512,7 @@ Partial Public Class PresupuestoVenta
                 TextBox11.Text = 1
             End If
         Else
-            If Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod." Then
+            If Me.cmdGrabar.Enabled And (Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod.") Then
                 filas = detPresupuestoVentas.Rows.Count
                 If filas > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
