@@ -75,7 +75,7 @@ Partial Public Class PresupuestoVentaDolarNeto
                 TextBox11.Text = 0
             End If
         Else
-            If Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod." Then
+            If Me.cmdGrabar.Enabled And (Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod.") Then
                 If detPresupuestoVentas.Rows.Count > 0 Then
                     Call Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
@@ -91,7 +91,7 @@ Partial Public Class PresupuestoVentaDolarNeto
                 TextBox11.Text = 1
             End If
         Else
-            If Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod." Then
+            If Me.cmdGrabar.Enabled And (Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod.") Then
                 If detPresupuestoVentas.Rows.Count > 0 Then
                     Call Mensaje("Solo puede definir antes de cargar el detalle...")
                 End If
