@@ -615,7 +615,7 @@ Partial Public Class PresupuestoVentaDolarTigre
                 TextBox11.Text = 0
             End If
         Else
-            If Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod." Then 'si esta editando el encabezado (cmdgrabar.enabled) 
+            If Me.cmdGrabar.Enabled And (Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod.") Then 'si esta editando el encabezado (cmdgrabar.enabled) 
                 'no pasara por aqui
                 If detPresupuestoVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
@@ -634,7 +634,7 @@ Partial Public Class PresupuestoVentaDolarTigre
                 TextBox11.Text = 1
             End If
         Else
-            If Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod." Then 'si esta editando el encabezado (cmdgrabar.enabled) 
+            If Me.cmdGrabar.Enabled And (Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod.") Then 'si esta editando el encabezado (cmdgrabar.enabled) 
                 'no pasara por aqui
                 If detPresupuestoVentas.Rows.Count > 0 Then
                     Mensaje("Solo puede definir antes de cargar el detalle...")
