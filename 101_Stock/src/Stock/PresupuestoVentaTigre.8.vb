@@ -14,7 +14,7 @@ Partial Public Class PresupuestoVentaTigre
             If RadioButton4.Checked = True Then TextBox11.Text = 0 Else TextBox11.Text = 1     '0=iva incluido,1=iva no incluido
 
         Else
-            If cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod." Then
+            If cmdGrabar.Enabled And (cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod.") Then
                 If detPresupuestoVentas.Rows.Count > 0 Then Mensaje("Solo puede definir antes de cargar el detalle...")
             End If
         End If
