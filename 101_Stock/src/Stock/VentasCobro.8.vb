@@ -791,7 +791,7 @@ Partial Public Class VentasCobro
             Else
                 TextBox11.Text = CStr(1)
             End If
-        ElseIf Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod." Then
+        ElseIf Me.cmdGrabar.Enabled And (Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod.") Then
             If detVentas.Rows.Count > 0 Then
                 Mensaje("Solo puede definir antes de cargar el detalle...")
             End If
