@@ -705,7 +705,7 @@ Partial Public Class VentasConsignacion
                 TextBox11.Text = 1
             End If
         Else
-            If Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod." Then
+            If Me.cmdGrabar.Enabled And (Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod.") Then
                 If detVentas.Rows.Count > 0 Then
                     Call Mensaje("Solo puede definir antes de cargar el detalle...")
 
@@ -723,7 +723,7 @@ Partial Public Class VentasConsignacion
                 TextBox11.Text = 0
             End If
         Else
-            If Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod." Then
+            If Me.cmdGrabar.Enabled And (Me.cmdGrabar.Text = "&Grabar" Or Me.cmdGrabar.Text = "&GrabarMod.") Then
                 If detVentas.Rows.Count > 0 Then
                     Call Mensaje("Solo puede definir antes de cargar el detalle...")
 
