@@ -94,6 +94,7 @@ Partial Public Class VentasPuntoCopia
         TxtMoneda17.TextoSQL(TxtMoneda17.Text)
         TxtMoneda25.TextoSQL(TxtMoneda25.Text)
         TxtMoneda27.TextoSQL(TxtMoneda27.Text)
+        TxtMoneda31.TextoSQL(TxtMoneda31.Text)
 
         CargarDetalle()
         cuentacuota = 0
