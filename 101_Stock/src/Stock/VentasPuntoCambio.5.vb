@@ -194,6 +194,7 @@ Partial Public Class VentasPuntoCambio
         TxtMoneda17.TextoSQL(TxtMoneda17.Text)
         TxtMoneda25.TextoSQL(TxtMoneda25.Text)
         TxtMoneda27.TextoSQL(TxtMoneda27.Text)
+        TxtMoneda31.TextoSQL(TxtMoneda31.Text)
         CargarDetalle()
 
         cuentacuota = 0
