@@ -331,7 +331,12 @@ Partial Public Class VentasPuntoCopia
 
             Panel1.BringToFront()
             Panel1.Visible = True
-            btAceptar.Focus()
+            If cuentacuota > 0 Then
+                btAceptar.Focus()
+            Else
+                NumericUpDown1.Focus()
+                NumericUpDown1.Select(0, 3)
+            End If
         End If
     End Sub
 
