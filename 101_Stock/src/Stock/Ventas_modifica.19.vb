@@ -576,7 +576,12 @@ Partial Public Class Ventas_modifica
                     NumericUpDown1.Select(0, 3)
                 End If
                 Panel1.Visible = True
-                btAceptar.Focus()
+                If cuentacuota > 0 Then
+                    btAceptar.Focus()
+                Else
+                    NumericUpDown1.Focus()
+                    NumericUpDown1.Select(0, 3)
+                End If
             End If
         End If
 
