@@ -729,7 +729,7 @@ Partial Public Class InventarioListado
     ''' <summary>
     ''' Checks only the pairs where both ends are filled. The first inverted pair shows a message,
     ''' focuses its desde box (Fecha2 for dates) and returns False. Code pairs are compared as
-    ''' strings.
+    ''' strings; the inventory and opening numbers as numbers, as the query does.
     ''' </summary>
     Function Validaciones() As Boolean
 
@@ -775,7 +775,7 @@ Partial Public Class InventarioListado
 
         If Me.txtdesdeinventario.Text.Trim.Length <> 0 And Me.txthastainventario.Text.Trim.Length <> 0 Then
 
-            If Me.txtdesdeinventario.Text > Me.txthastainventario.Text Then
+            If Val(Me.txtdesdeinventario.Text.Trim) > Val(Me.txthastainventario.Text.Trim) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....", Nothing)
                 Me.txtdesdeinventario.Focus()
                 Return False
@@ -785,7 +785,7 @@ Partial Public Class InventarioListado
 
         If Me.txtdesdeapertura.Text.Trim.Length <> 0 And Me.txthastaapertura.Text.Trim.Length <> 0 Then
 
-            If Me.txtdesdeapertura.Text > Me.txthastaapertura.Text Then
+            If Val(Me.txtdesdeapertura.Text.Trim) > Val(Me.txthastaapertura.Text.Trim) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....", Nothing)
                 Me.txtdesdeapertura.Focus()
                 Return False
