@@ -307,10 +307,11 @@ Partial Public Class VentasMayoristas
         Dim strTDC As String = ""
 
         If Not cmdGrabar.Enabled Then
-            ' The package filter points at the line about to be appended (Count + 1). The
-            ' gift-card filter uses Linea, which is 0 unless an existing line is being merged.
+            ' The package filter points at the line being merged, or else at the line about to
+            ' be appended (Count + 1). The gift-card filter uses Linea, which is 0 unless an
+            ' existing line is being merged.
             ' When cmdGrabar is enabled, both views keep whatever filter they already had.
-            dtEnvase.DefaultView.RowFilter = "Lin = " & detVentas.Rows.Count + 1 & " and CodProducto = " & TextBox9.Tag
+            dtEnvase.DefaultView.RowFilter = "Lin = " & IIf(EstadoDetalle = 2, Linea, detVentas.Rows.Count + 1) & " and CodProducto = " & TextBox9.Tag
             dtTDJRegalo.DefaultView.RowFilter = "Lin = " & Linea & " and CodProducto = " & TextBox9.Tag
         End If
 
