@@ -133,10 +133,11 @@ Partial Public Class VentasMinoristas
         Dim detallote As String = ""
         Dim TDJREGALO As String = ""
 
-        ' Only in this state are the views filtered here. Containers use the next line number and
-        ' gift cards use Linea; otherwise the views keep their current filter.
+        ' Only in this state are the views filtered here. Containers use the line being updated or
+        ' else the next line number, and gift cards use Linea; otherwise the views keep their
+        ' current filter.
         If Not cmdGrabar.Enabled Then
-            dtEnvase.DefaultView.RowFilter = "Lin = " & detVentas.Rows.Count + 1 & " and CodProducto = " & TextBox9.Tag
+            dtEnvase.DefaultView.RowFilter = "Lin = " & IIf(EstadoDetalle = 2, Linea, detVentas.Rows.Count + 1) & " and CodProducto = " & TextBox9.Tag
             dtTDJRegalo.DefaultView.RowFilter = "Lin = " & Linea & " and CodProducto = " & TextBox9.Tag
         End If
         ''''''''--------------------------------------------
