@@ -116,7 +116,7 @@ Partial Public Class VentasMinoristas2
         If cmdGrabar.Enabled = False Then
             ' The filter is set here only when cmdGrabar is disabled. Otherwise the view keeps its
             ' current filter, such as the one CargarLinea set for the edited line.
-            dtEnvase.DefaultView.RowFilter = "Lin = " & detVentas.Rows.Count + 1 & " and CodProducto = " & TextBox9.Tag
+            dtEnvase.DefaultView.RowFilter = "Lin = " & IIf(EstadoDetalle = 2, Linea, detVentas.Rows.Count + 1) & " and CodProducto = " & TextBox9.Tag
         End If
         If dtEnvase.DefaultView.Count > 0 Then
             For i As Integer = 0 To dtEnvase.DefaultView.Count - 1
