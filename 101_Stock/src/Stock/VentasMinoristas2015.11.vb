@@ -119,7 +119,7 @@ Partial Public Class VentasMinoristas2015
         Dim resumen As String = ""
 
         If cmdGrabar.Enabled = False Then
-            dtEnvase.DefaultView.RowFilter = "Lin = " & detVentas.Rows.Count + 1 & " and CodProducto = " & TextBox9.Tag
+            dtEnvase.DefaultView.RowFilter = "Lin = " & IIf(EstadoDetalle = 2, Linea, detVentas.Rows.Count + 1) & " and CodProducto = " & TextBox9.Tag
         End If
 
         Dim c2 As Integer
