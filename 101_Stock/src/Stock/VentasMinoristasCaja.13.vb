@@ -107,9 +107,10 @@ Partial Public Class VentasMinoristasCaja
         TxtMoneda6.TextoSQL(gravada)
         Dim LoteVentas As String = ""
         ' Filters are set only while cmdGrabar is disabled; otherwise the views keep their current
-        ' filter. Packaging rows match the next line number, and gift card rows match Linea.
+        ' filter. Packaging rows match the line being updated or else the next line number, and
+        ' gift card rows match Linea.
         If cmdGrabar.Enabled = False Then
-            dtEnvase.DefaultView.RowFilter = "Lin = " & detVentas.Rows.Count + 1 & " and CodProducto = " & Me.TextBox9.Tag
+            dtEnvase.DefaultView.RowFilter = "Lin = " & IIf(EstadoDetalle = 2, Linea, detVentas.Rows.Count + 1) & " and CodProducto = " & Me.TextBox9.Tag
             dtTDJRegalo.DefaultView.RowFilter = "Lin = " & Me.Linea & " and CodProducto = " & Me.TextBox9.Tag
         End If
         Dim i, r As Integer
