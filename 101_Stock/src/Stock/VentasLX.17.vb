@@ -332,6 +332,8 @@ Partial Public Class VentasLX
                                     Else
                                         _asd = 0
                                     End If
+                                Else
+                                    _asd = 0
                                 End If
                             End If
                         End While
