@@ -231,7 +231,7 @@ Partial Public Class Act_ListaPrecio
 
     ''' <summary>
     ''' txtFocus carries a command in its Text, and focusing it runs that command: "linea" saves the
-    ''' current inputs as a line, "agregarNuevoDetalle()" clears them, and "nolimpiar" only returns
+    ''' current inputs as a line, "agregarNuevoDetalle()" clears them, and "nolimpia" only returns
     ''' to the code box.
     ''' </summary>
     Private Sub txtFocus_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFocus.GotFocus
@@ -240,6 +240,7 @@ Partial Public Class Act_ListaPrecio
             ' inputs. The exception is when agregarDetalle replaces txtFocus.Text.
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
 
             TextBox9.Focus()
         End If
@@ -247,7 +248,7 @@ Partial Public Class Act_ListaPrecio
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
     End Sub
