@@ -203,8 +203,8 @@ Partial Public Class CompraCOPIA
     End Sub
     ''' <summary>
     ''' txtFocus.Text works as a pending command. "linea" adds the entered line,
-    ''' "agregarNuevoDetalle()" starts a new one, and "nolimpiar" only returns to the product code.
-    ''' Any other text, such as the "nolimpia" set on a rejected entry, runs nothing.
+    ''' "agregarNuevoDetalle()" starts a new one, and "nolimpia", set on a rejected entry, only
+    ''' returns to the product code.
     ''' </summary>
     Private Sub txtFocus_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFocus.GotFocus
         If txtFocus.Text = "linea" Then
@@ -213,6 +213,7 @@ Partial Public Class CompraCOPIA
             ' a different text.
             Me.txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If Me.txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
 
@@ -221,7 +222,7 @@ Partial Public Class CompraCOPIA
             TextBox9.Focus()
         End If
 
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
 
             TextBox9.Focus()
         End If
