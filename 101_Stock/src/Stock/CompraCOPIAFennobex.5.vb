@@ -160,6 +160,7 @@ Partial Public Class CompraCOPIAFennobex
             txtFocus.Text = "agregarNuevoDetalle()"
 
             Me.agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             Me.TextBox9.Focus()
         End If
 
@@ -168,7 +169,7 @@ Partial Public Class CompraCOPIAFennobex
             Me.TextBox9.Focus()
         End If
 
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             Me.TextBox9.Focus()
         End If
     End Sub
