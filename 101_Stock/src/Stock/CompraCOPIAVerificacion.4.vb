@@ -55,8 +55,8 @@ Partial Public Class CompraCOPIAVerificacion
         End If
         If TxtMoneda3.Text = 0 Then
             Mensajes("Ingrese la cantidad")
-            ' Replacing the command text means a later focus on txtFocus matches none of its
-            ' branches, so no new line is started over the failed entry.
+            ' Replacing the command text means a later focus on txtFocus only returns to the
+            ' product code, so no new line is started over the failed entry.
             txtFocus.Text = "nolimpia"
             TxtMoneda3.Focus()
             Exit Sub
@@ -165,6 +165,7 @@ Partial Public Class CompraCOPIAVerificacion
             ' and then starts a new line, unless agregarDetalle has rewritten txtFocus.Text.
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
 
         End If
@@ -176,7 +177,7 @@ Partial Public Class CompraCOPIAVerificacion
 
         End If
 
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
 
         End If
