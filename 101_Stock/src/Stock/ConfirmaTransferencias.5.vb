@@ -301,6 +301,7 @@ Partial Public Class ConfirmaTransferencias
             ' success the next block also runs and clears the entry for a new line.
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox6.Focus()
 
         End If
@@ -309,7 +310,7 @@ Partial Public Class ConfirmaTransferencias
             TextBox6.Focus()
 
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox6.Focus()
         End If
     End Sub
