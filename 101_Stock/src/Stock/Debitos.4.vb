@@ -339,6 +339,7 @@ Partial Public Class Debitos
         If (txtFocus.Text = "linea") Then
             txtFocus.Text = "agregarNuevoDetalle()"
             Call agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             Me.TextBox9.Focus()
         End If
 
@@ -347,7 +348,7 @@ Partial Public Class Debitos
             Me.TextBox9.Focus()
         End If
 
-        If (txtFocus.Text = "nolimpiar") Then
+        If (txtFocus.Text = "nolimpia") Then
             TextBox9.Focus()
         End If
 
