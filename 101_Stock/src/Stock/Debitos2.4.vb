@@ -188,13 +188,14 @@ Partial Public Class Debitos2
             ' line is opened in this same event.
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle() '' 'agrego la linea
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus() '' 'abro una nueva linea en blanco
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
     End Sub
