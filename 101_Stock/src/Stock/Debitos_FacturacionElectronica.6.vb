@@ -145,7 +145,7 @@ Partial Public Class Debitos_FacturacionElectronica
 
         If TxtMoneda3.Text = 0 Then
             Mensaje("Ingrese la cantidad")
-            ' This value matches none of the txtFocus branches, so focus arriving there neither
+            ' With this value, focus arriving on txtFocus only returns to the code box; it neither
             ' adds nor clears the line while the user corrects it.
             txtFocus.Text = "nolimpia"
             TxtMoneda3.Focus()
@@ -183,13 +183,14 @@ Partial Public Class Debitos_FacturacionElectronica
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
     End Sub
