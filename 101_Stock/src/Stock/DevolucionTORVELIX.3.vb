@@ -102,6 +102,7 @@ Partial Public Class DevolucionTORVELIX
         If Me.txtFocus.Text = "linea" Then
             Me.txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If Me.txtFocus.Text = "nolimpia" Then Exit Sub
             Me.TextBox9.Focus()
         End If
 
@@ -110,7 +111,7 @@ Partial Public Class DevolucionTORVELIX
             Me.TextBox9.Focus()
         End If
 
-        If Me.txtFocus.Text.Equals("nolimpiar") Then
+        If Me.txtFocus.Text.Equals("nolimpia") Then
             Me.TextBox9.Focus()
         End If
     End Sub
