@@ -121,6 +121,7 @@ Partial Public Class Donacion
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             txtNumSucursal.Focus()
         End If
 
@@ -131,7 +132,7 @@ Partial Public Class Donacion
             agregarNuevoDetalle()
             txtNumSucursal.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             txtNumSucursal.Focus()
         End If
     End Sub
