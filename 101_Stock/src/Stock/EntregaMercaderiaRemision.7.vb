@@ -185,6 +185,7 @@ Partial Public Class EntregaMercaderiaRemision
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
@@ -192,7 +193,7 @@ Partial Public Class EntregaMercaderiaRemision
             TextBox9.Focus()
 
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
 
         End If
