@@ -513,14 +513,15 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
             ' agregarDetalle and then agregarNuevoDetalle.
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        ' "nolimpiar" only moves focus and adds no detail row.
-        If txtFocus.Text = "nolimpiar" Then
+        ' "nolimpia" only moves focus and adds no detail row.
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
     End Sub
