@@ -439,6 +439,7 @@ Partial Public Class Expedicion
             ' runs agregarDetalle and then agregarNuevoDetalle in the same call.
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
 
@@ -446,7 +447,7 @@ Partial Public Class Expedicion
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
 
