@@ -1403,6 +1403,7 @@ Partial Public Class FormulaDerivados2_0
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
 
         End If
@@ -1411,7 +1412,7 @@ Partial Public Class FormulaDerivados2_0
             TextBox9.Focus()
         End If
 
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
 
         End If
