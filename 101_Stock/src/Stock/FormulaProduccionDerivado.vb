@@ -1339,6 +1339,7 @@ Partial Public Class FormulaProduccionDerivado
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
 
@@ -1347,7 +1348,7 @@ Partial Public Class FormulaProduccionDerivado
             TextBox9.Focus()
         End If
 
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
 
