@@ -732,7 +732,7 @@ Partial Public Class Impresion
     ''' <summary>
     ''' txtFocus is a hidden step marker rather than an input. Its text says what to do when focus
     ''' lands here: "linea" adds the current entry, "agregarNuevoDetalle()" clears the entry fields,
-    ''' and "nolimpiar" only returns to the code box.
+    ''' and "nolimpia" only returns to the code box.
     ''' </summary>
     Private Sub txtFocus_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFocus.GotFocus
         'Control para simular el tabulado en el datagrid
@@ -742,13 +742,14 @@ Partial Public Class Impresion
             ' fields after a good add. When agregarDetalle rejects the quantity, it sets the
             ' marker to "nolimpia", which skips that clearing and keeps what was typed.
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
     End Sub
