@@ -592,13 +592,14 @@ Partial Public Class MesaDetalle
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             Call AgregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             Call AgregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
     End Sub
