@@ -1193,6 +1193,7 @@ Partial Public Class OrdenProdEditarFormula
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
 
@@ -1201,7 +1202,7 @@ Partial Public Class OrdenProdEditarFormula
             TextBox9.Focus()
         End If
 
-        If txtFocus.Text = "nolimpiar" Then TextBox9.Focus()
+        If txtFocus.Text = "nolimpia" Then TextBox9.Focus()
 
     End Sub
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
