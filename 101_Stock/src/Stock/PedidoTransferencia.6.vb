@@ -206,6 +206,7 @@ Partial Public Class PedidoTransferencia
 
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
 
@@ -215,7 +216,7 @@ Partial Public Class PedidoTransferencia
             TextBox9.Focus()
         End If
 
-        If txtFocus.Text = "nolimpiar" Then TextBox9.Focus()
+        If txtFocus.Text = "nolimpia" Then TextBox9.Focus()
 
     End Sub
     Private Sub RadioButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton1.Click, RadioButton2.Click
