@@ -611,13 +611,14 @@ Partial Public Class PendientesMercaderias
             ' agregarDetalle and then agregarNuevoDetalle in the same call.
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TxtMoneda2.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
             TxtMoneda2.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TxtMoneda2.Focus()
         End If
     End Sub
