@@ -466,6 +466,7 @@ Partial Public Class PresupuestoLordalix
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
 
@@ -478,7 +479,7 @@ Partial Public Class PresupuestoLordalix
             TextBox9.Focus()
 
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
 
         End If
