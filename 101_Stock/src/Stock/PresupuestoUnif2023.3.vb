@@ -425,12 +425,13 @@ Partial Public Class PresupuestoUnif2023
             ' and keep the entered values for correction.
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
         ' Reached in the same event after a successful "linea" add, so the inputs are cleared for
         ' the next product.
         If txtFocus.Text = "agregarNuevoDetalle()" Then agregarNuevoDetalle() : TextBox9.Focus()
-        If txtFocus.Text = "nolimpiar" Then TextBox9.Focus() : Exit Sub
+        If txtFocus.Text = "nolimpia" Then TextBox9.Focus() : Exit Sub
 
     End Sub
 End Class
