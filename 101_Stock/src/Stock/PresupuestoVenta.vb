@@ -354,13 +354,14 @@ Partial Public Class PresupuestoVenta
 		If CType(txtFocus, TextBox).Text = "linea" Then
 			CType(txtFocus, TextBox).Text = "agregarNuevoDetalle()"
 			agregarDetalle()
+			If CType(txtFocus, TextBox).Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
         If CType(txtFocus, TextBox).Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If CType(txtFocus, TextBox).Text = "nolimpiar" Then
+        If CType(txtFocus, TextBox).Text = "nolimpia" Then
             TextBox9.Focus()
         End If
     End Sub
