@@ -282,13 +282,14 @@ Partial Public Class PresupuestoVenta2
             ' quantity or price failure, agregarDetalle overwrites this text, so that check no
             ' longer matches and the entered values are kept.
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
     End Sub
