@@ -146,8 +146,8 @@ Partial Public Class PresupuestoVentaNeto
         If CDbl(TxtMoneda3.Text) = 0 Then
 
             Mensaje("Ingrese la cantidad")
-            ' None of the txtFocus handler's branches matches "nolimpia", so a later focus on
-            ' txtFocus neither adds nor clears a line and the typed values stay.
+            ' The txtFocus handler's "nolimpia" branch only returns to the code box, so a later
+            ' focus on txtFocus neither adds nor clears a line and the typed values stay.
             txtFocus.Text = "nolimpia"
             TxtMoneda3.Focus()
             Exit Sub
@@ -197,6 +197,7 @@ Partial Public Class PresupuestoVentaNeto
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
         ' This check must follow the one above: after a line is added the text is already
@@ -206,7 +207,7 @@ Partial Public Class PresupuestoVentaNeto
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
     End Sub
