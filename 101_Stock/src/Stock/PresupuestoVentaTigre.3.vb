@@ -89,6 +89,7 @@ Partial Public Class PresupuestoVentaTigre
         If Me.txtFocus.Text = "linea" Then
             Me.txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If Me.txtFocus.Text = "nolimpia" Then Exit Sub
             Me.TextBox9.Focus()
         End If
 
@@ -100,7 +101,7 @@ Partial Public Class PresupuestoVentaTigre
         End If
 
 
-        If Me.txtFocus.Text = "nolimpiar" Then
+        If Me.txtFocus.Text = "nolimpia" Then
             Me.TextBox9.Focus()
 
         End If
