@@ -409,14 +409,15 @@ Partial Public Class RemisionCliente
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             AgregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        ' "nolimpiar" only returns focus and adds no line.
-        If txtFocus.Text = "nolimpiar" Then
+        ' "nolimpia" only returns focus and adds no line.
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
     End Sub
