@@ -225,13 +225,14 @@ Partial Public Class Reposicion2
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox6.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
             TextBox6.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox6.Focus()
         End If
     End Sub
