@@ -188,6 +188,7 @@ SinRegistro:
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox6.Focus()
         End If
 
@@ -196,7 +197,7 @@ SinRegistro:
             TextBox6.Focus()
         End If
 
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox6.Focus()
         End If
 
