@@ -557,6 +557,7 @@ Partial Public Class TransferenciasModificacion
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox6.Focus()
         End If
         ' This order is deliberate. The marker is switched to "agregarNuevoDetalle()" before
@@ -566,7 +567,7 @@ Partial Public Class TransferenciasModificacion
             agregarNuevoDetalle()
             TextBox6.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox6.Focus()
         End If
     End Sub
