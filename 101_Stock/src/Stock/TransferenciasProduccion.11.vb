@@ -126,7 +126,7 @@ Partial Public Class TransferenciasProduccion
         End If
         If IsNumeric(TxtMoneda3.Text) = False Then
             Mensaje("Ingrese la cantidad", WinPopup1)
-            ' This value matches none of the GotFocus checks, so moving focus to txtFocus neither
+            ' With this value, moving focus to txtFocus only returns to the code box; it neither
             ' adds nor clears the line.
             txtFocus.Text = "nolimpia"
             TxtMoneda33.Text = ""
@@ -391,13 +391,14 @@ Partial Public Class TransferenciasProduccion
             ' after the line is added.
             txtFocus.Text = "agregarNuevoDetalle()"
             Call agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox6.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             Call agregarNuevoDetalle()
             TextBox6.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox6.Focus()
         End If
     End Sub
