@@ -182,6 +182,7 @@ Partial Public Class DevolucionNeta
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
 
@@ -190,7 +191,7 @@ Partial Public Class DevolucionNeta
             TextBox9.Focus()
         End If
 
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
 
