@@ -322,13 +322,14 @@ final:
             ' editor keeps what the user typed.
             txtFocus.Text = "agregarNuevoDetalle()"
             Call agregarDetalle()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
             TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             Call agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
 
@@ -337,13 +338,14 @@ final:
             ' unless validation replaced this text.
             txtFocus.Text = "agregarNuevoDetalleProducto()"
             Call agregarDetalleProducto()
+            If txtFocus.Text = "nolimpiaProducto" Then Exit Sub
             TextBox1.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalleProducto()" Then
             Call agregarNuevoDetalleProducto()
             TextBox1.Focus()
         End If
-        If txtFocus.Text = "nolimpiarProducto" Then
+        If txtFocus.Text = "nolimpiaProducto" Then
             TextBox1.Focus()
         End If
 
