@@ -436,7 +436,8 @@ Partial Public Class PresupuestoVentaDolar
             ' runs in this same call and resets them for the next line.
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
-            If txtFocus.Text <> "nolimpia" Then TextBox9.Focus()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
+            TextBox9.Focus()
 
         End If
 
@@ -445,7 +446,7 @@ Partial Public Class PresupuestoVentaDolar
             TextBox9.Focus()
         End If
 
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
 
