@@ -206,7 +206,8 @@ Partial Public Class PresupuestoVentaDolarNeto
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
-            If txtFocus.Text <> "nolimpia" Then TextBox9.Focus()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
+            TextBox9.Focus()
         End If
 
         If txtFocus.Text = "agregarNuevoDetalle()" Then
@@ -214,7 +215,7 @@ Partial Public Class PresupuestoVentaDolarNeto
             TextBox9.Focus()
         End If
 
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
     End Sub
