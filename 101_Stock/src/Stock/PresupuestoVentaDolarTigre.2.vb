@@ -363,13 +363,14 @@ Partial Public Class PresupuestoVentaDolarTigre
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
-            If txtFocus.Text <> "nolimpia" Then TextBox9.Focus()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
+            TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then TextBox9.Focus()
+        If txtFocus.Text = "nolimpia" Then TextBox9.Focus()
     End Sub
 End Class
 End Namespace
