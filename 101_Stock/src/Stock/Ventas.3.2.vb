@@ -315,13 +315,14 @@ Partial Public Class Ventas
             ' text, so the next check fails and the entered values are not cleared.
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
-            If txtFocus.Text <> "nolimpia" Then txtFocus.Focus()
+            If txtFocus.Text = "nolimpia" Then Exit Sub
+            txtFocus.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
             TextBox9.Focus()
         End If
-        If txtFocus.Text = "nolimpiar" Then
+        If txtFocus.Text = "nolimpia" Then
             TextBox9.Focus()
         End If
     End Sub
