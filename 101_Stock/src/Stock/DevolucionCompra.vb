@@ -527,6 +527,7 @@ Partial Public Class DevolucionCompra
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             AgregarDetalle()
+            If txtFocus.Text = "nolimpiar" Then Exit Sub
             TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
