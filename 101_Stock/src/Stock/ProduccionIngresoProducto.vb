@@ -557,6 +557,7 @@ Inherits System.Windows.Forms.Form
         If txtFocus.Text = "linea" Then
             txtFocus.Text = "agregarNuevoDetalle()"
             agregarDetalle()
+            If txtFocus.Text = "nolimpiar" Then Exit Sub
             TextBox9.Focus()
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
