@@ -108,6 +108,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         If TxtFocus.Text = "linea" Then
             TxtFocus.Text = "agregarNuevoDetalle()"
             AgregarDetalle()
+            If TxtFocus.Text = "nolimpia" Then Exit Sub
             TxtProducto.Focus()
 
         End If
