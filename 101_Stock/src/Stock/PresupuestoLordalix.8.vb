@@ -146,7 +146,7 @@ Partial Public Class PresupuestoLordalix
         If CDec(TxtMoneda3.Text) <= 0 Then
             Mensaje("Ingrese la cantidad", WinPopup1)
             txtFocus.Text = "nolimpia"
-            txtFocus.Focus()
+            TxtMoneda3.Focus()
             Exit Sub
         End If
         ' Price is rejected only when it is exactly zero. Quantity must be greater than zero.
