@@ -347,8 +347,7 @@ Partial Public Class Debitos2
             If cuentacuota > 0 Then
                 MakeTotalesCobranza()
                 ' A plan with cuentacuota 1 was made from zero instalments, so the spinner is set
-                ' back to 0. The check below then turns it into 1 and resets the frequency to 30
-                ' days.
+                ' back to 0.
                 If cuentacuota = 1 Then
                     NumericUpDown1.Value = 0
                 Else
@@ -359,7 +358,7 @@ Partial Public Class Debitos2
                 NumericUpDown1.Focus()
                 NumericUpDown1.Select(0, 1)
             End If
-            If NumericUpDown1.Value = 0 Then
+            If NumericUpDown1.Value = 0 And cuentacuota = 0 Then
                 NumericUpDown1.Value = 1
                 TextBox26.Text = 30
             End If
