@@ -342,7 +342,6 @@ Partial Public Class DebitosMod
                 MakeTotalesCobranza()
 
                 ' A single installment is stored as cuentacuota = 1 but shown as 0 installments.
-                ' The check below then sets it to 1 with a 30-day frequency.
                 If cuentacuota = 1 Then
                     NumericUpDown1.Value = 0
                 Else
@@ -353,8 +352,8 @@ Partial Public Class DebitosMod
                 NumericUpDown1.Focus()
                 NumericUpDown1.Select(0, 1)
             End If
-            ' A count of 0 is always replaced here by 1 installment every 30 days.
-            If NumericUpDown1.Value = 0 Then
+            ' A count of 0 for a new plan is replaced here by 1 installment every 30 days.
+            If NumericUpDown1.Value = 0 And cuentacuota = 0 Then
                 NumericUpDown1.Value = 1
                 TextBox26.Text = 30
             End If
