@@ -303,10 +303,8 @@ Partial Public Class Debitos_FacturacionElectronica
                     NumericUpDown1.Focus()
                     NumericUpDown1.Select(0, 1)
                 End If
-                ' This runs after the cuentacuota branch. A spinner left at 0 is forced to 1 and
-                ' the frequency is reset to 30, which overrides the single-payment value set
-                ' above.
-                If NumericUpDown1.Value = 0 Then
+                ' Defaults for a new plan: one instalment every 30 days.
+                If NumericUpDown1.Value = 0 And cuentacuota = 0 Then
                     NumericUpDown1.Value = 1
                     TextBox26.Text = 30
                 End If
