@@ -478,9 +478,8 @@ Partial Public Class VentasActivoFijoFE
                 NumericUpDown1.Select(0, 1)
             End If
 
-            ' This runs after the branch above, so any counter left at 0 becomes 1 installment
-            ' with a 30-day interval.
-            If NumericUpDown1.Value = 0 Then
+            ' A new plan with the counter left at 0 becomes 1 installment with a 30-day interval.
+            If NumericUpDown1.Value = 0 And cuentacuota = 0 Then
                 NumericUpDown1.Value = 1
                 TextBox26.Text = 30
             End If
