@@ -436,9 +436,8 @@ Partial Public Class VentasCobro
                 NumericUpDown1.Select(0, 1)
             End If
 
-            ' The up-down never stays at 0 when the panel opens: 0 becomes 1 installment with a
-            ' 30-day frequency.
-            If NumericUpDown1.Value = 0 Then
+            ' For a new plan, 0 becomes 1 installment with a 30-day frequency.
+            If NumericUpDown1.Value = 0 And cuentacuota = 0 Then
                 NumericUpDown1.Value = 1
                 TextBox26.Text = CStr(30)
             End If
