@@ -366,7 +366,7 @@ Partial Class VentasComision
                 NumericUpDown1.Select(0, 1)
             End If
 
-            If NumericUpDown1.Value = 0 Then
+            If NumericUpDown1.Value = 0 And cuentacuota = 0 Then
                 NumericUpDown1.Value = 1
                 TextBox26.Text = 30
             End If
