@@ -274,8 +274,7 @@ Partial Public Class VentasFarmacia
             PrimerVencimiento()
             If cuentacuota > 0 Then
                 MakeTotalesCobranza()
-                ' A cuentacuota of 1 is shown as 0, and the check below turns 0 into 1 with a
-                ' 30-day frequency, so a single-row plan shows as one installment.
+                ' A cuentacuota of 1 is shown as 0, the single-payment count.
                 If cuentacuota = 1 Then
                     NumericUpDown1.Value = 0
                 Else
@@ -286,7 +285,7 @@ Partial Public Class VentasFarmacia
                 NumericUpDown1.Focus()
                 NumericUpDown1.Select(0, 1)
             End If
-            If NumericUpDown1.Value = 0 Then
+            If NumericUpDown1.Value = 0 And cuentacuota = 0 Then
                 NumericUpDown1.Value = 1
                 TextBox26.Text = 30
             End If
