@@ -318,8 +318,8 @@ Partial Public Class VentasFarmaciaManuales
                 Me.NumericUpDown1.Select(0, 1)
             End If
 
-            ' Zero instalments is replaced with one instalment every 30 days as the default.
-            If Me.NumericUpDown1.Value = 0 Then
+            ' For a new plan, zero instalments is replaced with one instalment every 30 days as the default.
+            If Me.NumericUpDown1.Value = 0 And cuentacuota = 0 Then
                 Me.NumericUpDown1.Value = 1
                 Me.TextBox26.Text = 30
             End If
