@@ -325,8 +325,8 @@ Partial Public Class VentasManual
                 NumericUpDown1.Select(0, 1)
 
             End If
-            ' A count of 0 left here is replaced by one instalment with a 30-day interval.
-            If NumericUpDown1.Value = 0 Then
+            ' A count of 0 for a new plan is replaced by one instalment with a 30-day interval.
+            If NumericUpDown1.Value = 0 And cuentacuota = 0 Then
                 NumericUpDown1.Value = 1
                 TextBox26.Text = 30
             End If
