@@ -361,7 +361,8 @@ Partial Public Class Debitos
             ds = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", Principal.EmpCodigo)
 
             TextBox14.DataBindings.Add(New Binding("tag", ds, "Table.CODPRIORIDAD"))
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
 
         Finally
             If TextBox14.Tag = 0 Then
