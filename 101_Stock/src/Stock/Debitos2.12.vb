@@ -257,7 +257,8 @@ Partial Public Class Debitos2
             Me.TextBox14.DataBindings.Clear()
             sentDatos = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
             Me.TextBox14.DataBindings.Add(New System.Windows.Forms.Binding("tag", sentDatos, "Table.CODPRIORIDAD"))
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
 
         Finally
             ' An unset Tag compares equal to 0 here, so a failed lookup also shows the message.
