@@ -121,7 +121,8 @@ Partial Public Class DebitosMod
             datos = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
             TextBox14.DataBindings.Add("tag", datos, "Table.CODPRIORIDAD")
 
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
 
         Finally
             If TextBox14.Tag = 0 Then
