@@ -46,7 +46,8 @@ Partial Public Class Debitos_FacturacionElectronica
             TextBox14.DataBindings.Clear()
             davPrioridad = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
             TextBox14.DataBindings.Add(New Binding("tag", davPrioridad, "Table.CODPRIORIDAD"))
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             ' The Finally block still runs when the query fails, so a missing order shows the
             ' warning.
