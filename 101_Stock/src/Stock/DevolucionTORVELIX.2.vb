@@ -421,10 +421,11 @@ Partial Public Class DevolucionTORVELIX
 
 
         Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
 
         Finally
             ' When nothing was bound, Tag is Nothing, and Nothing compares equal to 0. An empty
-            ' result or any swallowed exception therefore shows this warning.
+            ' result or a failed load (shown above) therefore shows this warning.
             If TextBox14.Tag = 0 Then
                 Mensajes("No existe orden en Precio Prioridad, por favor verifique")
 
