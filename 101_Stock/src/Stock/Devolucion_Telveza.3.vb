@@ -463,7 +463,8 @@ Partial Public Class Devolucion_Telveza
             ds = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", Principal.EmpCodigo)
             TextBox14.DataBindings.Add(New System.Windows.Forms.Binding("tag", ds, "Table.CODPRIORIDAD"))
 
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             ' limpiar sets the Tag to 0 and Load calls it before this method. If the lookup fails
             ' or returns no row, the Tag is still 0 and the warning shows.
