@@ -349,7 +349,8 @@ Partial Public Class Pedidos
             ' This binding is not cleared afterwards, unlike the rate bindings, so the Tag follows
             ' the bound data.
             TextBox14.DataBindings.Add(New Binding("tag", ds, "Table.CODPRIORIDAD"))
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             If TextBox14.Tag = 0 Then Mensaje("No existe orden en Precio Prioridad, por favor verifique")
         End Try
