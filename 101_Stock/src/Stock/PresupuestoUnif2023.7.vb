@@ -208,7 +208,8 @@ Partial Public Class PresupuestoUnif2023
             TextBox14.DataBindings.Add(New Binding("tag", DsOrdenPrioridad, "Table.CODPRIORIDAD"))
 
 
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             ' Under late binding, a Tag of Nothing compares equal to 0, so the message also shows
             ' when the binding never set Tag.
