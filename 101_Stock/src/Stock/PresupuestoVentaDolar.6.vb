@@ -222,7 +222,8 @@ Partial Public Class PresupuestoVentaDolar
             Ds = sentPresupuestoVenta.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", Principal.EmpCodigo)
             Me.TextBox14.DataBindings.Add(New Binding("tag", Ds, "Table.CODPRIORIDAD"))
 
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             ' If no value was bound, Tag stays Nothing, which VB compares equal to 0, so the
             ' message covers that case too.
