@@ -112,9 +112,10 @@ Partial Public Class PresupuestoVentaDolarTigre
             TextBox14.DataBindings.Clear()
             dsOrden = sentPresupuestoVenta.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", Principal.EmpCodigo)
             TextBox14.DataBindings.Add(New Binding("tag", dsOrden, "Table.CODPRIORIDAD"))
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
-            ' The empty Catch swallows lookup errors. A Tag still Nothing also compares equal to 0
+            ' Lookup errors are shown above. A Tag still Nothing also compares equal to 0
             ' here, so a failed lookup shows the warning too.
             If TextBox14.Tag = 0 Then Mensaje("No existe orden en Precio Prioridad, por favor verifique")
         End Try
