@@ -421,7 +421,8 @@ Partial Public Class PresupuestoVentaNeto
 
             Me.TextBox14.DataBindings.Add(New Binding("tag", Datos, "Table.CODPRIORIDAD"))
 
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             ' If the binding failed, Tag is Nothing, and Nothing = 0 is True in Visual Basic, so
             ' the message shows then too.
