@@ -218,7 +218,8 @@ Partial Public Class PresupuestoVentaTigre
             Me.TextBox14.DataBindings.Clear()
             dsprioridad = sentPresupuestoVenta.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
             Me.TextBox14.DataBindings.Add(New Binding("tag", dsprioridad, "Table.CODPRIORIDAD"))
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             ' If no binding was made, Tag is Nothing, which compares equal to 0, so a missing row
             ' also shows the message.
