@@ -55,8 +55,9 @@ Partial Public Class VentaUnif2022
             dtsfinal = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
             TextBox14.DataBindings.Add(New System.Windows.Forms.Binding("tag", dtsfinal, "Table.CODPRIORIDAD"))
         Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
-            ' Every exception in the load is swallowed. A zero tag is the only sign that no
+            ' A load error is shown above. A zero tag means that no
             ' priority order was found.
             If TextBox14.Tag = 0 Then
                 Mensaje("No existe orden en Precio Prioridad, por favor verifique")
