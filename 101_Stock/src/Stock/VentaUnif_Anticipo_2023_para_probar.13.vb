@@ -55,9 +55,10 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
             DsPrioridad = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
             TextBox14.DataBindings.Add(New Binding("tag", DsPrioridad, "Table.CODPRIORIDAD"))
         Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
 
         Finally
-            ' Any exception is swallowed above, so a load that leaves Tag empty or zero shows this
+            ' Any exception is shown above, and a load that leaves Tag empty or zero shows this
             ' message.
             If TextBox14.Tag = 0 Then
                 Mensaje("No existe orden en Precio Prioridad, por favor verifique")
