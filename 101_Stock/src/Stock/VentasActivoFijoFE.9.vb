@@ -263,7 +263,8 @@ Partial Public Class VentasActivoFijoFE
                           "PRECIOPRIORIDAD",
                           EmpCodigo)
             TextBox14.DataBindings.Add(New Binding("tag", tablita, "Table.CODPRIORIDAD"))
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             If TextBox14.Tag = 0 Then
                 Mensaje("No existe orden en Precio Prioridad, por favor verifique")
