@@ -169,6 +169,7 @@ Partial Public Class VentasCaja
             sentOrdenprie = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
             TextBox14.DataBindings.Add(New Binding("tag", sentOrdenprie, "Table.CODPRIORIDAD"))
         Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
             TextBox14.Tag = Nothing
         Finally
             ' An unset Tag (Nothing) also compares equal to 0 here, so the message shows when no
