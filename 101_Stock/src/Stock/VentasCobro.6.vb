@@ -243,7 +243,8 @@ Partial Public Class VentasCobro
 
             TextBox14.DataBindings.Add(New Binding("tag", dsPrioridad, "Table.CODPRIORIDAD"))
 
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
 
         Finally
             If TextBox14.Tag = 0 Then
