@@ -153,7 +153,8 @@ Partial Public Class VentasComision
             TextBox14.DataBindings.Clear()
             ds = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
             TextBox14.DataBindings.Add(New Binding("tag", ds, "Table.CODPRIORIDAD"))
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
             Exit Sub
         Finally
             ' This check also runs when the load failed, so TextBox14.Tag must already hold a
