@@ -569,7 +569,8 @@ Partial Public Class VentasConsignacion
             rs2 = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
             TextBox14.DataBindings.Add(New Binding("tag", rs2, "Table.CODPRIORIDAD"))
 
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             If TextBox14.Tag = 0 Then
                 Mensaje("No existe orden en Precio Prioridad, por favor verifique")
