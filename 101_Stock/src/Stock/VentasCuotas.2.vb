@@ -237,6 +237,7 @@ Partial Public Class VentasCuotas
             TextBox14.DataBindings.Add(New Binding("tag", ds, "Table.CODPRIORIDAD"))
             ' si no existe prioridades mensaje de advertencia.
         Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
 
         Finally
             ' Tag is only set by the binding. When the lookup fails, the warning depends on how an
