@@ -216,7 +216,8 @@ Partial Public Class VentasFarmacia
 
             TextBox14.DataBindings.Add(New Binding("tag", data, "Table." & "CODPRIORIDAD"))
 
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             ' A Tag of 0 means no price priority row was bound.
             If TextBox14.Tag = 0 Then
