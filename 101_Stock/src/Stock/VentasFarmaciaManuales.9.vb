@@ -171,9 +171,10 @@ Partial Public Class VentasFarmaciaManuales
             TextBox14.DataBindings.Clear()
             ds = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", Principal.EmpCodigo)
             TextBox14.DataBindings.Add(New System.Windows.Forms.Binding("tag", ds, "Table.CODPRIORIDAD"))
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
-            ' An unset Tag compares equal to 0 here, so an exception swallowed above also leads to
+            ' An unset Tag compares equal to 0 here, so an exception shown above also leads to
             ' this message.
             If TextBox14.Tag = 0 Then
                 Mensaje("No existe orden en Precio Prioridad, por favor verifique")
