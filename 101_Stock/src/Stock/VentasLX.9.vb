@@ -229,7 +229,8 @@ Partial Public Class VentasLX
             TextBox14.DataBindings.Clear()
             ds51 = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", Principal.EmpCodigo)
             TextBox14.DataBindings.Add(New System.Windows.Forms.Binding("tag", ds51, "Table.CODPRIORIDAD"))
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             ' A Tag of 0 means no price priority order was loaded.
             If TextBox14.Tag = 0 Then
