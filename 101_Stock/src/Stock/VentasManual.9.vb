@@ -195,7 +195,8 @@ Partial Public Class VentasManual
             dsOrden = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", Stock.Principal.EmpCodigo)
             TextBox14.DataBindings.Add(New Binding("tag", dsOrden, "Table.CODPRIORIDAD"))
 
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             ' If the binding never set the Tag, Nothing compares equal to 0 here, so the message
             ' is shown.
