@@ -100,10 +100,11 @@ Partial Public Class VentasMayorista
             TextBox14.DataBindings.Clear()
             dsOrdenPrioridad = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
             TextBox14.DataBindings.Add(New Binding("tag", dsOrdenPrioridad, "Table.CODPRIORIDAD"))
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
 
         Finally
-            ' A swallowed error leaves Tag as Nothing. Nothing = 0 is True in late-bound
+            ' A failed load leaves Tag as Nothing. Nothing = 0 is True in late-bound
             ' comparison, so the message appears then as well.
             If TextBox14.Tag = 0 Then Mensaje("No existe orden en Precio Prioridad, por favor verifique")
         End Try
