@@ -389,7 +389,8 @@ Partial Public Class VentasNetas
                                                Principal.EmpCodigo)
             Me.TextBox14.DataBindings.Add(New _
               System.Windows.Forms.Binding("tag", dsprio, "Table.CODPRIORIDAD"))
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             If Me.TextBox14.Tag = 0 Then
                 Mensaje("No existe orden en Precio Prioridad, por favor verifique")
