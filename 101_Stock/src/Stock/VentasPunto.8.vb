@@ -588,7 +588,8 @@ Partial Public Class VentasPunto
             TextBox14.DataBindings.Add(New Binding("tag", ds, "Table.CODPRIORIDAD"))
 
 
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             ' An unbound Tag compares equal to 0, so a failed load also produces this message.
             If TextBox14.Tag = 0 Then
