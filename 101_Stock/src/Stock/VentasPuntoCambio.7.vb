@@ -104,9 +104,10 @@ Partial Public Class VentasPuntoCambio
             Ds = sentVentasPunto.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", Principal.EmpCodigo)
             TextBox14.DataBindings.Add(New Binding("tag", Ds, "Table.CODPRIORIDAD"))
 
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
-            ' The empty Catch swallows any failure. A Tag that was never bound compares equal to
+            ' After a failure is shown above, a Tag that was never bound compares equal to
             ' 0, so the message still shows.
             If TextBox14.Tag = 0 Then
                 Mensaje("No existe orden en Precio Prioridad, por favor verifique")
