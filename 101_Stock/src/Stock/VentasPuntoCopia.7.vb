@@ -117,9 +117,10 @@ Partial Public Class VentasPuntoCopia
             TextBox14.DataBindings.Clear()
             dsCodPrioridad = sentVentasPunto.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
             TextBox14.DataBindings.Add(New System.Windows.Forms.Binding("tag", dsCodPrioridad, "Table.CODPRIORIDAD"))
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
-            ' A Tag left as Nothing also compares equal to 0 here, so a swallowed failure still
+            ' A Tag left as Nothing also compares equal to 0 here, so a failure shown above still
             ' shows the warning.
             If TextBox14.Tag = 0 Then
                 Mensaje("No existe orden en Precio Prioridad, por favor verifique")
