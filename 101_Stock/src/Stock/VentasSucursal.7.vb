@@ -209,7 +209,8 @@ Partial Public Class VentasSucursal
             ds = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
 
             Me.TextBox14.DataBindings.Add(New Binding("tag", ds, "Table.CODPRIORIDAD"))
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             ' A Tag left unset compares equal to 0 here, so the message also covers a failed load.
             If TextBox14.Tag = 0 Then
