@@ -201,7 +201,8 @@ Partial Public Class Ventas_modifica
             Me.TextBox14.DataBindings.Clear()
             dt = (sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)).Tables(0)
             Me.TextBox14.DataBindings.Add(New Binding("Tag", dt, "CODPRIORIDAD"))
-        Catch
+        Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             ' Warns whenever no priority code was bound, including after a failed load.
             If Me.TextBox14.Tag = 0 Then
