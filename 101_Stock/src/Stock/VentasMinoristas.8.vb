@@ -285,6 +285,7 @@ Partial Public Class VentasMinoristas
                 btAceptar.Focus()
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
         End Try
     End Sub
