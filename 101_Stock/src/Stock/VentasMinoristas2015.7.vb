@@ -216,6 +216,7 @@ Partial Public Class VentasMinoristas2015
                 btAceptar.Focus()
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
         End Try
     End Sub
