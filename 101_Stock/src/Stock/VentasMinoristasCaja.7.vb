@@ -346,7 +346,7 @@ Partial Public Class VentasMinoristasCaja
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         Finally
         End Try
     End Sub
