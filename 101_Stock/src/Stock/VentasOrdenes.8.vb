@@ -376,7 +376,7 @@ Partial Public Class VentasOrdenes
             If detCobranza.Rows.Count > 0 Then
                 ' Setting Value raises ValueChanged when the value changes; that handler can
                 ' regenerate the instalments unless TextBox1 is filled or TxtMoneda12 is empty. A
-                ' count outside the control's Minimum/Maximum throws and is swallowed below.
+                ' count outside the control's Minimum/Maximum throws and is reported below.
                 NumericUpDown1.Value = detCobranza.Rows.Count
                 TextBox22.Text = detCobranza.Rows(0).Item("VENCIMIENTO")
                 MakeTotalesCobranza()
@@ -406,7 +406,7 @@ Partial Public Class VentasOrdenes
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         Finally
         End Try
     End Sub
