@@ -388,7 +388,7 @@ Partial Public Class VentasSalon
                 btAceptar.Focus()
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         Finally
 
         End Try
