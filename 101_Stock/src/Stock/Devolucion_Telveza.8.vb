@@ -466,7 +466,8 @@ Partial Public Class Devolucion_Telveza
                 Mensaje("El comprobante aun no esta con un estadO APROBADO, intente enviarlo una vez que este aprobado")
             End If
         Catch ex As Exception
-
+            cmdenviarmail.Enabled = True
+            Mensaje(ex.Message)
         End Try
 
     End Sub
