@@ -18,7 +18,8 @@ Partial Public Class Ventas
                 Mensaje("El comprobante aun no esta con un estadO APROBADO, intente enviarlo una vez que este aprobado")
             End If
         Catch ex As Exception
-
+            cmdenviarmail.Enabled = True
+            Mensaje(ex.Message)
         End Try
     End Sub
 
