@@ -637,8 +637,10 @@ Partial Public Class Devolucion
         ' Success is judged only by the collection form having a positive number in TextBox1 after
         ' it closes. Cancelling that form therefore returns False.
         If Val(ObjCobro.TextBox1.Text) > 0 Then
+            ObjCobro.Dispose()
             Return True
         End If
+        ObjCobro.Dispose()
         Return False
     End Function
 
