@@ -340,8 +340,10 @@ Partial Public Class DevolucionNeta
 
         objcobrocliente.ShowDialog() 'SE EJECUTA EL COBROCLIENTE
         If Val(objcobrocliente.TextBox1.Text) > 0 Then 'GRABO EL COBROCLIENTE
+            objcobrocliente.Dispose()
             Return True
         Else
+            objcobrocliente.Dispose()
             Return False
         End If
     End Function
