@@ -363,8 +363,10 @@ Partial Public Class DevolucionTORVELIX
         ' Val of an empty or non-numeric number gives 0, so a collection that was not saved
         ' reports False.
         If Val(frm.TextBox1.Text) > 0 Then
+            frm.Dispose()
             Return True
         Else
+            frm.Dispose()
             Return False
         End If
 
