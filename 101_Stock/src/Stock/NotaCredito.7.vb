@@ -312,8 +312,10 @@ Partial Public Class NotaCredito
         ' Success is read from frm.TextBox1 after the dialog closes. Empty or non-numeric text
         ' gives Val 0 and counts as failure.
         If Val(frm.TextBox1.Text) > 0 Then
+            frm.Dispose()
             Return True
         Else
+            frm.Dispose()
             Return False
         End If
     End Function
