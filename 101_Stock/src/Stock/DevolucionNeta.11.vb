@@ -255,7 +255,7 @@ Partial Public Class DevolucionNeta
         codcomprobante = TextBox3.Tag
         Dim bConsulta As Integer
         bConsulta = sentFuncion.Validar_Tabla("CODCOBRANZA", "COBRANZAS", "NUMCOMPROBANTE", TextBox4.Text, EmpCodigo.ToString & " AND FECHACOBRO = '" & TextBox5.Text.Replace("'", "''") & "' AND CODCOMPROBANTE = " & codcomprobante & " ")
-        Dim objfrmMensaje As frmMensaje = New frmMensaje
+        Using objfrmMensaje As frmMensaje = New frmMensaje
         objfrmMensaje.lblMensaje.Text = "Aplicará esta devolución en Cuenta Corriente"
         objfrmMensaje.ShowDialog()
         If objfrmMensaje.DialogResult = Windows.Forms.DialogResult.Yes Then
@@ -276,6 +276,7 @@ Partial Public Class DevolucionNeta
             objfrmMensaje.Dispose()
             Return True
         End If
+        End Using
     End Function
     Function aplicaCuentaCorriente(ByVal importe As Decimal) As Boolean
         Dim objcobrocliente As New CobroCliente
