@@ -125,7 +125,7 @@ Partial Public Class DevolucionTORVELIX
             ' The invoice path is taken only when the MODALIDADPAGO lookup for that sale returns
             ' 1. Any other value offers an advance receipt instead.
             If montoFacturasaplicadas = 1 Then
-                Dim frm As New frmMensaje
+                Using frm As New frmMensaje
                 frm.lblMensaje.Text = "Aplicará esta devolución en Cuenta Corriente"
                 frm.ShowDialog()
                 If frm.DialogResult = Windows.Forms.DialogResult.Yes Then
@@ -187,8 +187,9 @@ Partial Public Class DevolucionTORVELIX
                         End If
                     End If
                 End If
+                End Using
             Else
-                Dim frm As New frmMensaje
+                Using frm As New frmMensaje
                 frm.lblMensaje.Text = "Se genera Recibo de Anticipo?"
                 frm.ShowDialog()
                 If frm.DialogResult = Windows.Forms.DialogResult.Yes Then
@@ -201,9 +202,10 @@ Partial Public Class DevolucionTORVELIX
                         Return False
                     End If
                 End If
+                End Using
             End If
         Else
-            Dim frm As New frmMensaje
+            Using frm As New frmMensaje
             frm.lblMensaje.Text = "Aplicará esta devolución en Cuenta Corriente"
             frm.ShowDialog()
             If frm.DialogResult = Windows.Forms.DialogResult.Yes Then
@@ -279,10 +281,8 @@ Partial Public Class DevolucionTORVELIX
                         Return False
                     End If
                 End If
-            Else
-                ' Only this branch disposes the prompt form.
-                frm.Dispose()
             End If
+            End Using
         End If
         ' Reached when the user answers No to a prompt. In that case True is returned although no
         ' credit was applied.
