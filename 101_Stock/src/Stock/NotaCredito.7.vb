@@ -19,8 +19,7 @@ Partial Public Class NotaCredito
             ' returns 1. Any other result offers an advance receipt for the full amount instead.
             If retorno = 1 Then
                 'existeventa
-                Dim NewMsg As frmMensaje
-                NewMsg = New frmMensaje
+                Using NewMsg As frmMensaje = New frmMensaje
                 NewMsg.lblMensaje.Text = "Aplicará esta devolución en Cuenta Corriente"
                 NewMsg.ShowDialog()
                 If NewMsg.DialogResult = System.Windows.Forms.DialogResult.Yes Then
@@ -93,9 +92,9 @@ Partial Public Class NotaCredito
                         End If
                     End If
                 End If
+                End Using
             Else
-                Dim NewMsg2 As frmMensaje
-                NewMsg2 = New frmMensaje
+                Using NewMsg2 As frmMensaje = New frmMensaje
                 NewMsg2.lblMensaje.Text = "Se genera Recibo de Anticipo?"
                 NewMsg2.ShowDialog()
                 If NewMsg2.DialogResult = System.Windows.Forms.DialogResult.Yes Then
@@ -111,10 +110,10 @@ Partial Public Class NotaCredito
                         Return False
                     End If
                 End If
+                End Using
             End If
         Else
-            Dim NewMsg As frmMensaje
-            NewMsg = New frmMensaje
+            Using NewMsg As frmMensaje = New frmMensaje
             NewMsg.lblMensaje.Text = "Aplicará esta devolución en Cuenta Corriente"
             NewMsg.ShowDialog()
             If NewMsg.DialogResult = System.Windows.Forms.DialogResult.Yes Then
@@ -209,10 +208,8 @@ Partial Public Class NotaCredito
                         Return False
                     End If
                 End If
-            Else
-                'no
-                NewMsg.Dispose()
             End If
+            End Using
         End If
         ' Declining either confirmation reaches this line, so callers get True even when nothing
         ' was applied.
