@@ -198,15 +198,6 @@ Partial Public Class Debitos
         Label50.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.USUARIO"))
         lblPedido.DataBindings.Add(New Binding("Tag", dsMoverVentas, "Table.CODPEDIDO"))
         lblPedido.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.NUMPEDIDO"))
-        If RadioButton1.Checked = True Then
-            Dim IngCodigo As String = Principal.funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & Val(TextBox1.Text) & "----", "", Principal.EmpCodigo)
-            If IngCodigo > 0 Then
-                limpiarFormaCobro()
-                CargarFormaDeCobro(IngCodigo)
-            Else
-                limpiarFormaCobro()
-            End If
-        End If
         LimpiarDatabinds()
         LimpiarDatabindsMoneda()
 
@@ -228,6 +219,15 @@ Partial Public Class Debitos
         Else
             RadioButton1.Checked = True
             RadioButton2.Checked = False
+        End If
+        If RadioButton1.Checked = True Then
+            Dim IngCodigo As String = Principal.funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & Val(TextBox1.Text) & "----", "", Principal.EmpCodigo)
+            If IngCodigo > 0 Then
+                limpiarFormaCobro()
+                CargarFormaDeCobro(IngCodigo)
+            Else
+                limpiarFormaCobro()
+            End If
         End If
         'PORCENTAJE DE IVA PREDETERMINADO
         IvaPredeterminado()
