@@ -62,22 +62,6 @@ Partial Public Class Debitos2
         lblPedido.DataBindings.Add(New Binding("Tag", dsMoverVentas, "Table.CODPEDIDO"))
         lblPedido.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.NUMPEDIDO"))
 
-        ' This reads the radio state left by the previous document, because the radios are only
-        ' set again at the end of this method.
-        If RadioButton1.Checked = True Then
-            Dim cob As String
-            cob = Principal.funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & CLng(Val(TextBox1.Text)) & "----", "", Principal.EmpCodigo)
-            ' cob is compared as a number, so it must hold a numeric code; that code selects the
-            ' collection form to load.
-            If cob > 0 Then
-                Call limpiarFormaCobro()
-                'cargar la forma de cobro 
-                CargarFormaDeCobro(cob)
-            Else
-                Call limpiarFormaCobro()
-            End If
-        End If
-
         LimpiarDatabinds()
         LimpiarDatabindsMoneda()
         TxtMoneda1.TextoSQL(TxtMoneda1.Text)
@@ -102,6 +86,19 @@ Partial Public Class Debitos2
         Else
             RadioButton1.Checked = True
             RadioButton2.Checked = False
+        End If
+        If RadioButton1.Checked = True Then
+            Dim cob As String
+            cob = Principal.funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & CLng(Val(TextBox1.Text)) & "----", "", Principal.EmpCodigo)
+            ' cob is compared as a number, so it must hold a numeric code; that code selects the
+            ' collection form to load.
+            If cob > 0 Then
+                Call limpiarFormaCobro()
+                'cargar la forma de cobro 
+                CargarFormaDeCobro(cob)
+            Else
+                Call limpiarFormaCobro()
+            End If
         End If
         Call IvaPredeterminado()
         saldocliente()
@@ -178,17 +175,6 @@ Partial Public Class Debitos2
         lblPedido.DataBindings.Add(New Binding("Tag", dsMoverVentas, "Table.CODPEDIDO"))
         lblPedido.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.NUMPEDIDO"))
 
-        If RadioButton1.Checked = True Then
-            Dim cob As String
-            cob = Principal.funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & CLng(Val(TextBox1.Text)) & "----", "", Principal.EmpCodigo)
-            If cob > 0 Then
-                Call limpiarFormaCobro()
-                'cargar la forma de cobro 
-                CargarFormaDeCobro(cob)
-            Else
-                Call limpiarFormaCobro()
-            End If
-        End If
         TextBox31.DataBindings.Add(New Binding("Tag", dsMoverVentas, "Table.CODCOBRADOR"))
 
         TextBox31.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.NUMCOBRADOR"))
@@ -274,6 +260,17 @@ Partial Public Class Debitos2
         Else
             RadioButton1.Checked = True
             RadioButton2.Checked = False
+        End If
+        If RadioButton1.Checked = True Then
+            Dim cob As String
+            cob = Principal.funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & CLng(Val(TextBox1.Text)) & "----", "", Principal.EmpCodigo)
+            If cob > 0 Then
+                Call limpiarFormaCobro()
+                'cargar la forma de cobro 
+                CargarFormaDeCobro(cob)
+            Else
+                Call limpiarFormaCobro()
+            End If
         End If
         Call IvaPredeterminado()
         saldocliente()
