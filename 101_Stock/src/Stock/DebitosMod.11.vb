@@ -109,15 +109,6 @@ Partial Public Class DebitosMod
         Label50.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.dsMoverVentas, "Table.USUARIO"))
         lblPedido.DataBindings.Add(New Windows.Forms.Binding("Tag", Me.dsMoverVentas, "Table.CODPEDIDO"))
         lblPedido.DataBindings.Add(New Windows.Forms.Binding("Text", Me.dsMoverVentas, "Table.NUMPEDIDO"))
-        If RadioButton1.Checked = True Then
-            INGRESO = Principal.funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & CLng(Val(TextBox1.Text)) & "----", "", EmpCodigo)
-            If INGRESO > 0 Then
-                limpiarFormaCobro()
-                Call CargarFormaDeCobro(INGRESO)
-            Else
-                limpiarFormaCobro()
-            End If
-        End If
         ' Bindings are dropped right after the values are read. The controls keep the loaded text,
         ' and later edits never write back into dsMoverVentas.
         LimpiarDatabinds()
@@ -145,6 +136,15 @@ Partial Public Class DebitosMod
         Else
             RadioButton1.Checked = True
             RadioButton2.Checked = False
+        End If
+        If RadioButton1.Checked = True Then
+            INGRESO = Principal.funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & CLng(Val(TextBox1.Text)) & "----", "", EmpCodigo)
+            If INGRESO > 0 Then
+                limpiarFormaCobro()
+                Call CargarFormaDeCobro(INGRESO)
+            Else
+                limpiarFormaCobro()
+            End If
         End If
         Call IvaPredeterminado()
         Call saldocliente()
@@ -216,15 +216,6 @@ Partial Public Class DebitosMod
         Label50.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.dsMoverVentas, "Table.USUARIO"))
         lblPedido.DataBindings.Add(New Windows.Forms.Binding("Tag", Me.dsMoverVentas, "Table.CODPEDIDO"))
         lblPedido.DataBindings.Add(New Windows.Forms.Binding("Text", Me.dsMoverVentas, "Table.NUMPEDIDO"))
-        If RadioButton1.Checked = True Then
-            Dim codIngreso As String = Principal.funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & CLng(Val(TextBox1.Text)) & "----", "", EmpCodigo)
-            If codIngreso > 0 Then
-                limpiarFormaCobro()
-                Call CargarFormaDeCobro(codIngreso)
-            Else
-                limpiarFormaCobro()
-            End If
-        End If
         TextBox31.DataBindings.Add(New System.Windows.Forms.Binding("Tag", Me.dsMoverVentas, "Table.CODCOBRADOR"))
         TextBox31.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.dsMoverVentas, "Table.NUMCOBRADOR"))
         Label90.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.dsMoverVentas, "Table.DESCOBRADOR"))
@@ -302,6 +293,15 @@ Partial Public Class DebitosMod
         ' whatever instalments were found.
         If Me.Tag = 23 Then
             RadioButton1.Checked = True
+        End If
+        If RadioButton1.Checked = True Then
+            Dim codIngreso As String = Principal.funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " & CLng(Val(TextBox1.Text)) & "----", "", EmpCodigo)
+            If codIngreso > 0 Then
+                limpiarFormaCobro()
+                Call CargarFormaDeCobro(codIngreso)
+            Else
+                limpiarFormaCobro()
+            End If
         End If
         Call IvaPredeterminado()
         Call saldocliente()
