@@ -91,26 +91,6 @@ Partial Public Class Debitos_FacturacionElectronica
 
 
 
-        ' This reads the radio buttons before this sale's instalments are counted further down.
-        ' The state is whatever the form held on entry.
-        If RadioButton1.Checked = True Then
-
-            ' Paso 1 - CONTROLO SI PASO POR LA CAJA
-            Dim correlativo As String
-            ' The sale key is taken from TextBox1, not from the search parameter. InvariantCulture
-            ' keeps the number free of group separators inside the SQL text.
-            correlativo = funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " + Val(TextBox1.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) + "----", "", EmpCodigo)
-            ' A value above zero means a cash-desk entry exists for the sale and its payment
-            ' details are loaded. Otherwise the payment panel is only cleared.
-            If correlativo > 0 Then
-                Call limpiarFormaCobro()
-                Call CargarFormaDeCobro(correlativo)
-            Else
-                limpiarFormaCobro()
-            End If
-
-        End If
-
         ' Runs after all bindings have pushed their values, so the controls keep the loaded text
         ' for the steps below.
         Call LimpiarDatabinds()
@@ -140,6 +120,23 @@ Partial Public Class Debitos_FacturacionElectronica
         Else
             RadioButton1.Checked = True
             RadioButton2.Checked = False
+        End If
+        If RadioButton1.Checked = True Then
+
+            ' Paso 1 - CONTROLO SI PASO POR LA CAJA
+            Dim correlativo As String
+            ' The sale key is taken from TextBox1, not from the search parameter. InvariantCulture
+            ' keeps the number free of group separators inside the SQL text.
+            correlativo = funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " + Val(TextBox1.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) + "----", "", EmpCodigo)
+            ' A value above zero means a cash-desk entry exists for the sale and its payment
+            ' details are loaded. Otherwise the payment panel is only cleared.
+            If correlativo > 0 Then
+                Call limpiarFormaCobro()
+                Call CargarFormaDeCobro(correlativo)
+            Else
+                limpiarFormaCobro()
+            End If
+
         End If
 
         Call IvaPredeterminado()
@@ -228,18 +225,6 @@ Partial Public Class Debitos_FacturacionElectronica
         Label50.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.USUARIO"))
         lblPedido.DataBindings.Add(New Binding("Tag", dsMoverVentas, "Table.CODPEDIDO"))
         lblPedido.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.NUMPEDIDO"))
-        If RadioButton1.Checked = True Then
-            ' Paso 1 - CONTROLO SI PASO POR LA CAJA
-            Dim correlativo As String
-            correlativo = funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " + Val(TextBox1.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) + "----", "", EmpCodigo)
-            If correlativo > 0 Then
-                Call limpiarFormaCobro()
-                Call CargarFormaDeCobro(correlativo)
-            Else
-                Call limpiarFormaCobro()
-            End If
-
-        End If
         'Paso 2 - RECUPERO COBRADOR Y SUCURSAL
         txtTipoComprobante1.DataBindings.Add(New Binding("Tag", dsMoverVentas, "Table.CODCOBRADOR"))
         txtTipoComprobante1.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.NUMCOBRADOR"))
@@ -334,6 +319,18 @@ Partial Public Class Debitos_FacturacionElectronica
         Else
             RadioButton1.Checked = True
             RadioButton2.Checked = False
+        End If
+        If RadioButton1.Checked = True Then
+            ' Paso 1 - CONTROLO SI PASO POR LA CAJA
+            Dim correlativo As String
+            correlativo = funcion.Descripcion_Tabla("CODINGRESO", "CAJAFACTURASCOBRADAS", "CODVENTA = " + Val(TextBox1.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) + "----", "", EmpCodigo)
+            If correlativo > 0 Then
+                Call limpiarFormaCobro()
+                Call CargarFormaDeCobro(correlativo)
+            Else
+                Call limpiarFormaCobro()
+            End If
+
         End If
 
         Call IvaPredeterminado()
