@@ -22,7 +22,6 @@ Partial Public Class VentasPunto
         Dim totaIva10 As Decimal
         Dim dbValor As Decimal
         Dim totalCantidad As Decimal
-        Dim dbIva10 As Decimal
 
         Dim gra As Decimal
         Dim montoIva As String
@@ -101,13 +100,7 @@ Partial Public Class VentasPunto
             totalIva = Math.Round(totalIva, canDecimales)
 
             If Val(TxtMoneda17.Text) > 0 Then
-                dbIva10 = (totalGra * CDec(TxtMoneda17.Text)) / 100
-                dbIva10 = Math.Round(dbIva10, canDecimales)
-
-                totalIva = 0
-                For numfila = 0 To detVentasPunto.Rows.Count - 1
-                    totalIva = totalIva + ((CDec(detVentasPunto.Rows(numfila).Item("Gravada")) - Math.Round((CDec(detVentasPunto.Rows(numfila).Item("Gravada")) * CDec(TxtMoneda17.Text)) / 100, canDecimales)) * CDec(detVentasPunto.Rows(numfila).Item("PorIva"))) / 100
-                Next
+                totalIva = IvaDeLineasConDescuento(False)
                 totalIva = Math.Round(totalIva, canDecimales)
 
             End If
@@ -116,13 +109,7 @@ Partial Public Class VentasPunto
             totaIva10 = totalIva
         Else
             If Val(TxtMoneda17.Text) > 0 Then
-                dbIva10 = (totalGra * CDec(TxtMoneda17.Text)) / 100
-                dbIva10 = Math.Round(dbIva10, canDecimales)
-
-                totalIva = 0
-                For numfila = 0 To detVentasPunto.Rows.Count - 1
-                    totalIva = totalIva + ((CDec(detVentasPunto.Rows(numfila).Item("Gravada")) - Math.Round((CDec(detVentasPunto.Rows(numfila).Item("Gravada")) * CDec(TxtMoneda17.Text)) / 100, canDecimales)) * CDec(detVentasPunto.Rows(numfila).Item("PorIva"))) / (100 + CDec(detVentasPunto.Rows(numfila).Item("PorIva")))
-                Next
+                totalIva = IvaDeLineasConDescuento(True)
                 totalIva = Math.Round(totalIva, 0)
                 totalIva = Math.Round(totalIva, canDecimales)
 
@@ -165,6 +152,21 @@ Partial Public Class VentasPunto
         CalcularVuelto()
 
     End Sub
+
+    ''' <summary>
+    ''' The VAT of the lines once the sale's discount percentage (TxtMoneda17) is taken off each
+    ''' line's taxed amount, at each line's own rate: added on top of the price, or included in it
+    ''' when ivaIncluido.
+    ''' </summary>
+    Private Function IvaDeLineasConDescuento(ByVal ivaIncluido As Boolean) As Decimal
+        Dim total As Decimal = 0
+        For Each fila As DataRow In detVentasPunto.Rows
+            Dim gravada As Decimal = CDec(fila("Gravada"))
+            Dim porIva As Decimal = CDec(fila("PorIva"))
+            total += (gravada - Math.Round(gravada * CDec(TxtMoneda17.Text) / 100, canDecimales)) * porIva / If(ivaIncluido, 100 + porIva, 100)
+        Next
+        Return total
+    End Function
 
     Private Sub TextBox9_Validated(sender As Object, e As EventArgs) Handles TextBox9.Validated
         If Not TextBox9.Text = "" Then

@@ -230,26 +230,16 @@ Partial Public Class VentasPuntoCambio
         If TextBox11.Text = 0 Then
             MontoIva = Math.Round(MontoIva, canDecimales)
             If Val(TxtMoneda17.Text) > 0 Then
-                Dim auxiva As Decimal = (Gravada * CDec(TxtMoneda17.Text) / 100)
-                auxiva = Math.Round(auxiva, canDecimales)
                 ' Each row's own rate applies to its taxed amount less the discount. Example:
                 ' Gravada 110000 at 10% with a 10% discount gives (110000 - 11000) * 10 / 100 = 9900.
-                MontoIva = 0
-                For Fila = 0 To detVentasPunto.Rows.Count - 1
-                    MontoIva = MontoIva + ((CDec(detVentasPunto.Rows(Fila).Item("Gravada")) - Math.Round(CDec(detVentasPunto.Rows(Fila).Item("Gravada")) * CDec(TxtMoneda17.Text) / 100, canDecimales)) * CDec(detVentasPunto.Rows(Fila).Item("PorIva"))) / 100
-                Next
+                MontoIva = IvaDeLineasConDescuento(False)
                 MontoIva = Math.Round(MontoIva, canDecimales)
             End If
             TxtMoneda11.Text = MontoIva
             Iva = MontoIva
         Else
             If Val(TxtMoneda17.Text) > 0 Then
-                Dim auxiva As Decimal = (Gravada * CDec(TxtMoneda17.Text) / 100)
-                auxiva = Math.Round(auxiva, canDecimales)
-                MontoIva = 0
-                For Fila = 0 To detVentasPunto.Rows.Count - 1
-                    MontoIva = MontoIva + ((CDec(detVentasPunto.Rows(Fila).Item("Gravada")) - Math.Round(CDec(detVentasPunto.Rows(Fila).Item("Gravada")) * CDec(TxtMoneda17.Text) / 100, canDecimales)) * CDec(detVentasPunto.Rows(Fila).Item("PorIva"))) / (100 + CDec(detVentasPunto.Rows(Fila).Item("PorIva")))
-                Next
+                MontoIva = IvaDeLineasConDescuento(True)
                 MontoIva = Math.Round(MontoIva, 0)
                 MontoIva = Math.Round(MontoIva, canDecimales)
             End If
@@ -294,5 +284,20 @@ Partial Public Class VentasPuntoCambio
 
         CalcularVuelto()
     End Sub
+
+    ''' <summary>
+    ''' The VAT of the lines once the sale's discount percentage (TxtMoneda17) is taken off each
+    ''' line's taxed amount, at each line's own rate: added on top of the price, or included in it
+    ''' when ivaIncluido.
+    ''' </summary>
+    Private Function IvaDeLineasConDescuento(ByVal ivaIncluido As Boolean) As Decimal
+        Dim total As Decimal = 0
+        For Each fila As DataRow In detVentasPunto.Rows
+            Dim gravada As Decimal = CDec(fila("Gravada"))
+            Dim porIva As Decimal = CDec(fila("PorIva"))
+            total += (gravada - Math.Round(gravada * CDec(TxtMoneda17.Text) / 100, canDecimales)) * porIva / If(ivaIncluido, 100 + porIva, 100)
+        Next
+        Return total
+    End Function
 End Class
 End Namespace

@@ -268,15 +268,9 @@ Partial Public Class VentasPuntoCopia
         If TextBox11.Text = 0 Then
             tIva = Math.Round(tIva, canDecimales)
             If Val(TxtMoneda17.Text) > 0 Then
-                Dim TotalDescuentoIva As Decimal
-                TotalDescuentoIva = (tBruto * CDec(TxtMoneda17.Text)) / 100
-                TotalDescuentoIva = Math.Round(TotalDescuentoIva, canDecimales)
                 ' Each row's own rate applies to its taxed amount less the discount. Example:
                 ' taxed 1100 at 10% with a 10% discount gives (1100 - 110) * 10 / 100 = 99.
-                tIva = 0
-                For cantRecorrido = 0 To detVentasPunto.Rows.Count - 1
-                    tIva = tIva + ((CDec(detVentasPunto.Rows(cantRecorrido).Item("Gravada")) - Math.Round((CDec(detVentasPunto.Rows(cantRecorrido).Item("Gravada")) * CDec(TxtMoneda17.Text)) / 100, canDecimales)) * CDec(detVentasPunto.Rows(cantRecorrido).Item("PorIva"))) / 100
-                Next
+                tIva = IvaDeLineasConDescuento(False)
                 tIva = Math.Round(tIva, canDecimales)
             End If
 
@@ -284,13 +278,7 @@ Partial Public Class VentasPuntoCopia
             tIvaFor = tIva
         Else
             If Val(TxtMoneda17.Text) > 0 Then
-                Dim TotalDescuentoIva As Decimal
-                TotalDescuentoIva = (tBruto * CDec(TxtMoneda17.Text)) / 100
-                TotalDescuentoIva = Math.Round(TotalDescuentoIva, canDecimales)
-                tIva = 0
-                For cantRecorrido = 0 To detVentasPunto.Rows.Count - 1
-                    tIva = tIva + ((CDec(detVentasPunto.Rows(cantRecorrido).Item("Gravada")) - Math.Round((CDec(detVentasPunto.Rows(cantRecorrido).Item("Gravada")) * CDec(TxtMoneda17.Text)) / 100, canDecimales)) * CDec(detVentasPunto.Rows(cantRecorrido).Item("PorIva"))) / (100 + CDec(detVentasPunto.Rows(cantRecorrido).Item("PorIva")))
-                Next
+                tIva = IvaDeLineasConDescuento(True)
                 tIva = Math.Round(tIva, 0)
                 tIva = Math.Round(tIva, canDecimales)
             End If
@@ -335,6 +323,21 @@ Partial Public Class VentasPuntoCopia
 
         CalcularVuelto()
     End Sub
+
+    ''' <summary>
+    ''' The VAT of the lines once the sale's discount percentage (TxtMoneda17) is taken off each
+    ''' line's taxed amount, at each line's own rate: added on top of the price, or included in it
+    ''' when ivaIncluido.
+    ''' </summary>
+    Private Function IvaDeLineasConDescuento(ByVal ivaIncluido As Boolean) As Decimal
+        Dim total As Decimal = 0
+        For Each fila As DataRow In detVentasPunto.Rows
+            Dim gravada As Decimal = CDec(fila("Gravada"))
+            Dim porIva As Decimal = CDec(fila("PorIva"))
+            total += (gravada - Math.Round(gravada * CDec(TxtMoneda17.Text) / 100, canDecimales)) * porIva / If(ivaIncluido, 100 + porIva, 100)
+        Next
+        Return total
+    End Function
 
 
 End Class
