@@ -176,7 +176,7 @@ Partial Public Class Ventas_modifica
         Dim i As Integer
         ' Every payment line and its matching cheque, card or credit-note detail are removed. Then
         ' the total and the change are recalculated.
-        For i = 0 To dtFormaCobro.Rows.Count - 1
+        For i = dtFormaCobro.Rows.Count - 1 To 0 Step -1
             Select Case dtFormaCobro.Rows(i).Item("FormaCobro")
                 Case "CHE"
                     EliminaChequeParaModificar(i)
@@ -277,7 +277,7 @@ Partial Public Class Ventas_modifica
                 ' The cheque is matched through the Linea of the selected payment row. If no
                 ' cheque has that Linea, nothing is changed.
                 If dtFormaCobro.Rows(lineaCobro).Item("Linea") = dtCheque.Rows(i).Item("Linea") Then
-                    dtCheque.Rows(i).Item("Linea") = lineaCobro
+                    dtCheque.Rows(i).Item("Linea") = dtFormaCobro.Rows(lineaCobro).Item("Linea")
                     dtCheque.Rows(i).Item("CodBanco") = codBanco
                     dtCheque.Rows(i).Item("Banco") = Banco
                     dtCheque.Rows(i).Item("Numero") = Cheque
