@@ -292,6 +292,8 @@ Partial Public Class Ventas_modifica
             TxtMoneda30.TextoSQL(TxtMoneda30.Text)
             TxtMoneda29.TextoSQL(TxtMoneda29.Text)
         Catch
+            TxtMoneda30.Text = ""
+            TxtMoneda29.Text = ""
         Finally
             ' An empty rate box means no rate was found for the date, or the lookup failed.
             If TxtMoneda30.Text.Length = 0 Then
