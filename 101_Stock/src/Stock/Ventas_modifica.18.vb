@@ -561,7 +561,6 @@ Partial Public Class Ventas_modifica
             Else
                 pbAgregarDsn.Focus()
             End If
-            pbAgregarDsn.Focus()
 
         End If
         If KeyAscii = 42 Then
