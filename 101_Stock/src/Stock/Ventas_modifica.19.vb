@@ -20,6 +20,7 @@ Partial Public Class Ventas_modifica
             MostrarPanel = False
             HabilitarPaneles()
             TextBox9.Focus()
+            Exit Sub
         End If
 
         ' Counts only the lines of the current product, so the sale quantity limit applies per
