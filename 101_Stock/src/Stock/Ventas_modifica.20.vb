@@ -488,7 +488,9 @@ Partial Public Class Ventas_modifica : Inherits System.Windows.Forms.Form
                     ' on when they subtract 1.
                     For l = 0 To detSimcard.Rows.Count - 1
                         'renumera las lineas
-                        detSimcard.Rows(l).Item("Lin") = l + 1
+                        If detSimcard.Rows(l).RowState <> DataRowState.Deleted Then
+                            detSimcard.Rows(l).Item("Lin") = l + 1
+                        End If
                     Next l
 
                     ' With no rows left, the grid's styles and data source are dropped before the
