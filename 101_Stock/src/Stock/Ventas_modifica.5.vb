@@ -19,7 +19,7 @@ Partial Public Class Ventas_modifica
         Dim precioventaneto As Decimal                      ' no lleva iva .....para calcular su valor monetario
         Dim Exenta As Decimal = CDec(TxtMoneda6.Text)
         Dim CostoU As Decimal = CDec(TxtMoneda18.Text)
-        Dim CostoPromedio As Decimal = CDec(TxtMoneda31.Text)
+        Dim CostoPromedio As Decimal = If(TxtMoneda31.Text = "", 0D, CDec(TxtMoneda31.Text))
         Dim PorcentajeRecargo As Decimal = CDec(TxtMoneda19.Text)
         Dim PorcentajeRecargoLista As Decimal = CDec(TxtMoneda22.Text)
         Dim PorcentajeIva As Decimal = CDec(TxtMoneda20.Text)
