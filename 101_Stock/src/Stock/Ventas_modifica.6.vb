@@ -98,7 +98,9 @@ Partial Public Class Ventas_modifica
             codmoneda = TextBox6.Tag
             Call MonedaCotizacion()
         Catch ex As Exception
-
+            If TextBox6.Text <> "" Then
+                Principal.Mensaje("Error al cargar la moneda predeterminada: " & ex.Message, WinPopup1)
+            End If
         Finally
             If TextBox6.Text = "" Then
                 Principal.Mensaje("No existe una moneda predeterminada, por favor ingrese una", WinPopup1)
