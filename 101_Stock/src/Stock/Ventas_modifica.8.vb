@@ -300,6 +300,7 @@ Namespace Stock
                             dgDetalle.Select(fila)
                             Exit Sub
                         End If
+                        detDsn.DefaultView.RowFilter = ""
 
 
                     End If
@@ -316,6 +317,7 @@ Namespace Stock
                             dgDetalle.Select(fila)
                             Exit Sub
                         End If
+                        detSimcard.DefaultView.RowFilter = ""
 
 
                     End If
