@@ -157,6 +157,7 @@ Partial Public Class Ventas_modifica
         End If
         If KeyAscii = 42 Then
             Dim x1 As String = "Fecha de Hoy..."
+            Fecha1.Text = Today.ToShortDateString
             Mensaje(x1, WinPopup1)
             e.Handled = True
         End If
