@@ -248,6 +248,7 @@ Partial Public Class Verificacion
                     Exit Sub
                 End If
             End If
+            sentFrm.Dispose()
 
             ' An empty branch blocks the adjustment even after the user has confirmed the list.
             If dt.Rows.Count > 0 Then
