@@ -245,7 +245,7 @@ Namespace stock
 			Else
 				' The slash is appended before the typed key is inserted. For example, typing 1,
 				' 2, 0 gives "12/0".
-				If KeyAscii <> 8 And (TextBox1.Text.Length = 2 Or TextBox1.Text.Length = 5) Then
+				If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox1.Text.Length = 2 Or TextBox1.Text.Length = 5) Then
 					TextBox1.AppendText("/")
 				End If
 				If KeyAscii = 13 Then 'Enter
@@ -269,7 +269,7 @@ Namespace stock
 			If InStr("0123456789/" & vbBack & vbCr & " *", Chr(KeyAscii)) = 0 Then
 				KeyAscii = 0
 			Else
-				If KeyAscii <> 8 And (TextBox3.Text.Length = 2 Or TextBox3.Text.Length = 5) Then
+				If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox3.Text.Length = 2 Or TextBox3.Text.Length = 5) Then
 					TextBox3.AppendText("/")
 				End If
 				If KeyAscii = 13 Then 'Enter
@@ -420,8 +420,11 @@ Namespace stock
 			If TextBox1.Text.Trim.Length = 0 And TextBox3.Text.Trim.Length <> 0 Then
 				condiciones = condiciones & "AND P.FECHAINGRESO <= CAST('" & TextBox3.Text.Trim & "' AS DATETIME)"
 			End If
+			If TextBox1.Text.Trim.Length <> 0 And TextBox3.Text.Trim.Length = 0 Then
+				condiciones = condiciones & "AND P.FECHAINGRESO >= CAST('" & TextBox1.Text.Trim & "' AS DATETIME)"
+			End If
 			If TextBox1.Text.Trim.Length = 0 And TextBox3.Text.Trim.Length = 0 Then
-				condiciones = condiciones & "AND P.FECHAINGRESO <= CAST('" & TextBox3.Text.Trim & "' AS DATETIME)"
+				condiciones = ""
 			End If
 		End Sub
 		
