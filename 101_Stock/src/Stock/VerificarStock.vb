@@ -63,6 +63,8 @@ Partial Public Class VerificarStock
 
         ' The Marca checkbox stores "1" when ticked, so only ticked rows pass. With several
         ' ticked, the first in table order is taken; with none, the form stays open.
+        Me.dgCantStock.EndEdit()
+        Me.BindingContext(Me.dgCantStock.DataSource).EndCurrentEdit()
         dtproductoNuevaSuc.DefaultView.RowFilter = "MARCA = 1"
 
         If (dtproductoNuevaSuc.DefaultView.Count > 0) Then
