@@ -113,18 +113,18 @@ Partial Public Class VerificarVencimientos
         Archivo.Load(infoReader.FullName)
         For Each elemento As Xml.XmlNode In Archivo("configuration")("Usuario")
             If elemento.Name = "add" Then
-                If elemento.Attributes.GetNamedItem("key").Value = "ClientesMostrador" Then
+                If elemento.Attributes.GetNamedItem("key").Value = "Existencias" Then
                     If Me.WindowState = FormWindowState.Maximized Then
                         elemento.Attributes.GetNamedItem("value").Value = "1"
                     Else
                         elemento.Attributes.GetNamedItem("value").Value = "0"
                     End If
                 End If
-                If elemento.Attributes.GetNamedItem("key").Value = "ClientesMostradorColor1" Then
-                    elemento.Attributes.GetNamedItem("value").Value = Color1
+                If elemento.Attributes.GetNamedItem("key").Value = "ExistenciasColor1" Then
+                    elemento.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
                 End If
-                If elemento.Attributes.GetNamedItem("key").Value = "ClientesMostradorColor2" Then
-                    elemento.Attributes.GetNamedItem("value").Value = Color2
+                If elemento.Attributes.GetNamedItem("key").Value = "ExistenciasColor2" Then
+                    elemento.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
                 End If
             End If
         Next
