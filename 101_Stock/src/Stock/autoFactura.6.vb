@@ -324,7 +324,7 @@ Partial Public Class AutoFactura
 			MakeDataStylePaganza()
 			myDataSet2 = New DataSet("detPaganza")
 
-			DgCuotas.DataSource = myDataSet2.tables("detPaganza")
+			DgCuotas.DataSource = detPaganza
 		End If
 
 	End Sub
@@ -530,6 +530,7 @@ Partial Public Class AutoFactura
 		If _frmMensaje.DialogResult = Windows.Forms.DialogResult.Yes Then
 			If nomImpresora = "" Then
 				Mensaje("No ha seleccionado una impresora")
+				_frmMensaje.Dispose()
 				Exit Sub
 			End If
 		End If
@@ -646,6 +647,7 @@ Partial Public Class AutoFactura
 					Using dlgImpresora As New PrintDialog()
 						If dlgImpresora.ShowDialog() = DialogResult.Cancel Then
 							myReportedoc.Dispose()
+							_frmMensaje.Dispose()
 							Exit Sub
 						End If
 						nomImpresora = dlgImpresora.PrinterSettings.PrinterName
@@ -654,6 +656,7 @@ Partial Public Class AutoFactura
 			End Using
 			myReportedoc.PrintOptions.PrinterName = nomImpresora.Trim
 			myReportedoc.PrintToPrinter(1, False, 0, 0)
+			myReportedoc.Dispose()
 
         End If
 		_frmMensaje.Dispose()
@@ -753,9 +756,9 @@ Partial Public Class AutoFactura
 						 "", "", "", "", "", "", "", "", "", "", "", "")
 
 			If Campo_clave_tablas <> "0" Then
-				TextBox3.Tag = Campo_clave_tablas
-				TextBox3.Text = Campo_numero_tablas
-				Label20.Text = Campo_descripcion_tablas
+				txtSucursalCob.Tag = Campo_clave_tablas
+				txtSucursalCob.Text = Campo_numero_tablas
+				lblSucursalCob.Text = Campo_descripcion_tablas
 			End If
 
 			e.Handled = True
