@@ -29,12 +29,11 @@ Public Class Tcp
                     Dim sendBytes As [Byte]() = Encoding.ASCII.GetBytes(Envio)
                     networkStream.Write(sendBytes, 0, sendBytes.Length)
 
-                    ' The whole buffer is decoded, so bytes the read did not fill appear as
-                    ' trailing Chr(0) in the returned text.
+                    ' Only the bytes the read actually filled are decoded.
                     Dim bytes(clientSocket.ReceiveBufferSize) As Byte
-                    networkStream.Read(bytes, 0, CInt(clientSocket.ReceiveBufferSize))
+                    Dim leidos As Integer = networkStream.Read(bytes, 0, CInt(clientSocket.ReceiveBufferSize))
 
-                    Dim rec As String = System.Text.Encoding.ASCII.GetString(bytes)
+                    Dim rec As String = System.Text.Encoding.ASCII.GetString(bytes, 0, leidos)
                     If rec <> """Aknowloedge" Then
                         retorno = rec
                     End If
@@ -54,6 +53,8 @@ Public Class Tcp
         Catch ex As Exception
 
             retorno = "Error:" & ex.ToString & vbCrLf
+        Finally
+            clientSocket.Close()
         End Try
 
 
