@@ -844,14 +844,14 @@ Partial Public Class controlcomisiones
                     ' act on. A value of 0 means no row is chosen.
                     linea = hti.Row + 1
                     estadoDetalle = 2
-                    TxtMoneda1.Text = dgdetalle(hti.Row, 13)
-                    TxtMoneda2.Text = dgdetalle(hti.Row, 14)
-                    TxtMoneda3.Text = dgdetalle(hti.Row, 15)
-                    TxtMoneda4.Text = dgdetalle(hti.Row, 16)
-                    TxtMoneda5.Text = dgdetalle(hti.Row, 17)
-                    TxtMoneda6.Text = dgdetalle(hti.Row, 19)
-                    TxtMoneda7.Text = dgdetalle(hti.Row, 21)
-                    TxtMoneda8.Text = dgdetalle(hti.Row, 27)
+                    TxtMoneda1.Text = dtDetalle.Rows(hti.Row).Item("facant")
+                    TxtMoneda2.Text = dtDetalle.Rows(hti.Row).Item("descant")
+                    TxtMoneda3.Text = dtDetalle.Rows(hti.Row).Item("saldoant")
+                    TxtMoneda4.Text = dtDetalle.Rows(hti.Row).Item("comision")
+                    TxtMoneda5.Text = dtDetalle.Rows(hti.Row).Item("factura")
+                    TxtMoneda6.Text = dtDetalle.Rows(hti.Row).Item("descuento")
+                    TxtMoneda7.Text = dtDetalle.Rows(hti.Row).Item("pago")
+                    TxtMoneda8.Text = dtDetalle.Rows(hti.Row).Item("retencion")
 
 
                     dgdetalle.Select(hti.Row)
@@ -1300,8 +1300,8 @@ Partial Public Class controlcomisiones
         Dim obtabla As New PlanillaServicioFennobex
         obtabla.MakeDataSetServicioFennobex()
         If dtDuplicado.Rows.Count Then
-            DgDetalle2.DataSource = dtDetalle
-            Dim fila As Integer = dtDetalle.Rows.Count - 1
+            DgDetalle2.DataSource = dtDuplicado
+            Dim fila As Integer = dtDuplicado.Rows.Count - 1
             Dim currentCell1 As New DataGridCell(fila, 0)
             DgDetalle2.CurrentCell = currentCell1
         Else
@@ -1752,11 +1752,15 @@ Partial Public Class controlcomisiones
     End Sub
 
     ''' <summary>
-    ''' Writes the eight edited amounts into row linea - 1. linea must be 1 or more, or the row
-    ''' index is out of range. The system totals (facsistema, dessistema, retsistema) keep their
+    ''' Writes the eight edited amounts into row linea - 1. linea must be 1 or more; otherwise
+    ''' nothing is written. The system totals (facsistema, dessistema, retsistema) keep their
     ''' loaded values.
     ''' </summary>
     Private Sub MakeDataSet()
+        If linea < 1 Then
+            Mensajes("Seleccione una Linea!")
+            Exit Sub
+        End If
         dtDetalle.Rows(linea - 1)("facant") = TxtMoneda1.Text
         dtDetalle.Rows(linea - 1)("descant") = TxtMoneda2.Text
         dtDetalle.Rows(linea - 1)("saldoant") = TxtMoneda3.Text
@@ -1870,7 +1874,7 @@ Partial Public Class controlcomisiones
     ''' </summary>
     Private Sub LinkLabel2_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
         If TextBox3.Text.Length > 0 Then
-            If ImportarExtractoCuenta.Desactivar(TextBox3.Text, TextBox2.Text, TextBox2.Text, UsuCodigo, EmpCodigo, dtDetalle) Then
+            If ImportarExtractoCuenta.Desactivar(TextBox3.Text, EmpCodigo, UsuCodigo, TextBox1.Text, TextBox2.Text, dtDetalle) Then
                 Mensajes("Registro Desactivado")
             Else
                 Mensajes("Registro No se Desactivó")
