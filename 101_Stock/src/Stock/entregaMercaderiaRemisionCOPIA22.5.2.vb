@@ -80,8 +80,8 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                 TextBox3.Text = ""
                 TextBox3.Focus()
             End If
-            ' Any failure from here on is swallowed, and Timbrado and the validity dates keep
-            ' whatever they held before.
+            ' Any failure from here on is shown in a message, and Timbrado and the validity dates
+            ' keep whatever they held before.
             dr = sentdetpc.Ultimo(ComprobanteManual, IpMaquina, Principal.EmpCodigo, Principal.SucCodigo)
             Try
                 ' If several rows come back, the last row's values win.
@@ -90,12 +90,14 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                     iniciovigencia = dr("FECHAVALIDEZINICIO")
                     finvigencia = dr("FECHAVALIDEZFIN")
                 End While
-            Catch
+            Catch ex As Exception
+                MsgBox(ex.ToString())
             Finally
                 dr.Close()
             End Try
 
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.ToString())
         End Try
     End Sub
     Private Sub cmdGrabar_Click(sender As Object, e As EventArgs) Handles cmdGrabar.Click
