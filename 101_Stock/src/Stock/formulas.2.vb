@@ -179,6 +179,7 @@ Partial Public Class formulas
         TxtMoneda1.Text = ""
         TxtMoneda3.Text = ""
         TxtMoneda3.Tag = ""
+        TextBox3.Tag = ""
         TextBox6.Text = ""
 
     End Sub
