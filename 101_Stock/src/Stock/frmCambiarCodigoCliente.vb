@@ -7,7 +7,7 @@ Partial Public Class frmCambiarCodigoCliente
     Public Sub Grabar()
         If txtClienteNuevo.TextLength = 0 Then
             Mensaje("Debe cargar el codigo del cliente")
-            txtCliente.Focus()
+            txtClienteNuevo.Focus()
             Exit Sub
         End If
         If txtCliente.TextLength = 0 Then
@@ -101,9 +101,9 @@ Partial Public Class frmCambiarCodigoCliente
     End Sub
     Private Sub txtCliente_Validated(sender As Object, e As EventArgs) Handles txtCliente.Validated
         If txtCliente.Text <> "" Then
-            ' If the text still equals the number picked in the search, the lookup is skipped and
-            ' the Tag set there is kept.
-            If Campo_numero_tablas <> txtCliente.Text Then
+            ' If the text still equals the number picked in the search and the Tag still holds
+            ' the key set there, the lookup is skipped and that Tag is kept.
+            If Campo_numero_tablas <> txtCliente.Text OrElse CStr(txtCliente.Tag) <> CStr(Campo_clave_tablas) Then
 
                 txtCliente.Tag = funcion.Validar_Tabla("CODCLIENTE", "CLIENTES", "NUMCLIENTE", txtCliente.Text, EmpCodigo)
                 If txtCliente.Tag > 0 Then
