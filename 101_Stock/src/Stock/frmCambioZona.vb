@@ -103,7 +103,7 @@ Partial Public Class frmCambioZona
                 Buscar_Tabla("CLIENTES", "FLOOR(CAST(NUMCLIENTE AS NUMERIC) / 1000) * 1000 + 1000 -1", "FLOOR(CAST(NUMCLIENTE AS NUMERIC) / 1000) * 1000", _
                              "FLOOR(CAST(NUMCLIENTE AS NUMERIC) / 1000) * 1000", "Buscar Zona", "", " FLOOR(CAST(NUMCLIENTE AS NUMERIC) / 1000)", "", "COUNT(NUMCLIENTE)", "Cantidad Utilizada", _
                              "", "", "", "", "", "", "")
-                If Campo_clave_tablas <> 0 Then
+                If Campo_descripcion_tablas <> "0" Then
                     txtClienteNuevo.Text = Campo_numero_tablas : txtClienteNuevo.Tag = Campo_clave_tablas
                     ' Desde and Hasta bound the zone and are used as the range of free numbers.
                     Dim Desde As Long = CLng(Campo_clave_tablas)
