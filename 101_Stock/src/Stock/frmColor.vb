@@ -390,6 +390,7 @@ Partial Public Class frmColor
     ''' Same return to browse mode as Grabar, without saving.
     ''' </summary>
     Public Sub Cancelar()
+        existe = False
         TextBox1.ReadOnly = False
         HabilitarBotones()
         cmdNuevo.Focus()
