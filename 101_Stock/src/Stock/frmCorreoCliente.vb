@@ -278,6 +278,7 @@ Handles Me.KeyDown, txtEmail.KeyDown, txtEmail2.KeyDown, LinkLabel1.KeyDown, txt
             AddHandler __timer.Tick, Sub()
                                          RaiseEvent Keypress(Nothing, keyArgs)
                                          __timer.Stop()
+                                         __timer.Dispose()
                                      End Sub
             __timer.Start()
 
