@@ -265,7 +265,7 @@ Partial Public Class frmEliminarClientes
                 txtHastaFecha.Focus()
                 e.Handled = True
             Case Keys.Down
-                txtDesdeCliente.Focus()
+                txtHastaCliente.Focus()
                 e.Handled = True
         End Select
     End Sub
