@@ -352,6 +352,7 @@ Partial Public Class frmEntrega
             MakeStyle()
         Catch ex As Exception
             Dim mensajeError As String = ex.ToString
+            Mensaje(ex.Message, WinPopup1)
         End Try
 
     End Sub
@@ -473,6 +474,8 @@ Partial Public Class frmEntrega
         If itemEncontrado = False Then
             Dim resultado As DialogResult = MessageBox.Show("Este producto no se encuentra en la factura,¿Desea reemplazarlo?", "Pregunta", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             If resultado = DialogResult.Yes Then
+                txtCodCorrecto.Text = ""
+                txtCodCorrecto.Tag = 0
                 PanelReemplazo.Visible = True
                 txtCodCorrecto.Focus()
             Else
@@ -667,7 +670,7 @@ Partial Public Class frmEntrega
             If ff.Rows(i)("CANT_ENTREGADA") <> ff.Rows(i)("CANTIDAD") Then
                 msginfo = "La cantidad entregada no es igual a la cantidad a entregar" & vbCrLf
             End If
-            If ff.Rows(i)(productoEntregado) = False Then
+            If ff.Rows(i)("ENTREGADO") = False Then
                 productoEntregado = 0
             End If
         Next
@@ -677,6 +680,7 @@ Partial Public Class frmEntrega
         msg.ShowDialog()
         msg.cmdSi.Focus()
         If msg.DialogResult = Windows.Forms.DialogResult.Cancel Then
+            msg.Dispose()
             Exit Sub
         Else
             msg.Dispose()
@@ -1247,8 +1251,6 @@ Partial Public Class frmEntrega
     End Sub
 
     Private Sub PanelReemplazo_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PanelReemplazo.Paint
-        txtCodCorrecto.Text = ""
-        txtCodCorrecto.Tag = 0
         txtCodCorrecto.Focus()
     End Sub
     Sub MakeDataSetItems3(ByVal CodProducto As Long, ByVal cantidadEntregada As Decimal)
