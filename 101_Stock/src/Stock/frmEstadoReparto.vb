@@ -69,10 +69,10 @@ Partial Public Class frmEstadoReparto
                     End If
                 End If
                 If elem.Attributes.GetNamedItem("key").Value = "EstadoRepartoColor1" Then
-                    TopLeftColor.Color = Color.FromName(elem.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(elem.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If elem.Attributes.GetNamedItem("key").Value = "EstadoRepartoColor2" Then
-                    BottomRightColor.Color = Color.FromName(elem.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(elem.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
