@@ -171,7 +171,7 @@ Partial Public Class frmMensajeImprimeDesc
         Dim ele As Xml.XmlNode
         For Each ele In doc("configuration")("Usuario")
             If ele.Name = "add" Then
-                If ele.Attributes.GetNamedItem("key").Value = "frmMensajeImprimeDescEstado" Then
+                If ele.Attributes.GetNamedItem("key").Value = "frmMensajeImprimeDesc" Then
                     If Me.WindowState = FormWindowState.Maximized Then
                         ele.Attributes.GetNamedItem("value").Value = "1"
                     Else
@@ -179,14 +179,14 @@ Partial Public Class frmMensajeImprimeDesc
                     End If
                 End If
 
-                ' color1 and color2 stay Nothing unless ColorChanged has run since the form
-                ' opened.
-                If ele.Attributes.GetNamedItem("key").Value = "VentasColor1" Then
-                    ele.Attributes.GetNamedItem("value").Value = color1
+                ' The current gradient colours are written, whether or not ColorChanged has run
+                ' since the form opened.
+                If ele.Attributes.GetNamedItem("key").Value = "frmMensajeImprimeDescColor1" Then
+                    ele.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
                 End If
 
-                If ele.Attributes.GetNamedItem("key").Value = "VentasColor2" Then
-                    ele.Attributes.GetNamedItem("value").Value = color2
+                If ele.Attributes.GetNamedItem("key").Value = "frmMensajeImprimeDescColor2" Then
+                    ele.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
                 End If
 
             End If
