@@ -426,22 +426,22 @@ Partial Public Class FrmOrdenfabricacion222
             ' Cell indexes follow the columns of the active table style, and under the size-curve
             ' style index 0 is the hidden Lin column. A click outside any row gives row -1, so the
             ' read throws and the Catch leaves the labels as they were.
-            Label8.Text = dgDetalle.Item(myHitTest.Row, 0)
-            Label10.Text = dgDetalle.Item(myHitTest.Row, 1)
-            Label11.Text = dgDetalle.Item(myHitTest.Row, 2)
-            Label14.Text = dgDetalle.Item(myHitTest.Row, 3)
-            Label15.Text = dgDetalle.Item(myHitTest.Row, 4)
-            Label20.Text = dgDetalle.Item(myHitTest.Row, 5)
-            Label21.Text = dgDetalle.Item(myHitTest.Row, 6)
+            Label8.Text = dgDetalle.Item(myHitTest.Row, 1)
+            Label10.Text = dgDetalle.Item(myHitTest.Row, 2)
+            Label11.Text = dgDetalle.Item(myHitTest.Row, 3)
+            Label14.Text = dgDetalle.Item(myHitTest.Row, 4)
+            Label15.Text = dgDetalle.Item(myHitTest.Row, 5)
+            Label20.Text = dgDetalle.Item(myHitTest.Row, 6)
+            Label21.Text = dgDetalle.Item(myHitTest.Row, 7)
 
-            Label22.Text = dgDetalle.Item(myHitTest.Row, 7)
-            Label23.Text = dgDetalle.Item(myHitTest.Row, 8)
-            Label24.Text = dgDetalle.Item(myHitTest.Row, 9)
-            Label25.Text = dgDetalle.Item(myHitTest.Row, 10)
-            Label26.Text = dgDetalle.Item(myHitTest.Row, 11)
-            Label27.Text = dgDetalle.Item(myHitTest.Row, 12)
-            Label30.Text = dgDetalle.Item(myHitTest.Row, 13)
-            Label31.Text = dgDetalle.Item(myHitTest.Row, 14)
+            Label22.Text = dgDetalle.Item(myHitTest.Row, 8)
+            Label23.Text = dgDetalle.Item(myHitTest.Row, 9)
+            Label24.Text = dgDetalle.Item(myHitTest.Row, 10)
+            Label25.Text = dgDetalle.Item(myHitTest.Row, 11)
+            Label26.Text = dgDetalle.Item(myHitTest.Row, 12)
+            Label27.Text = dgDetalle.Item(myHitTest.Row, 13)
+            Label30.Text = dgDetalle.Item(myHitTest.Row, 14)
+            Label31.Text = dgDetalle.Item(myHitTest.Row, 15)
 
             dgDetalle.Select(myHitTest.Row)
 
@@ -678,8 +678,8 @@ Partial Public Class FrmOrdenfabricacion222
         If KeyAscii = 42 Then
             Buscar_Tabla("MODELO", "DESMODELO", "CODMODELO", "NUMMODELO", "", "", "", "", "", "", "", "", "", "", "", "", "")
             If Campo_clave_tablas <> "0" Then
-                TextBox2.Tag = Campo_clave_tablas
-                TextBox2.Text = Campo_numero_tablas
+                TextBox6.Tag = Campo_clave_tablas
+                TextBox6.Text = Campo_numero_tablas
                 Label7.Text = Campo_descripcion_tablas
 
             End If
