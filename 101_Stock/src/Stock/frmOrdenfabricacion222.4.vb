@@ -131,7 +131,6 @@ Partial Public Class FrmOrdenfabricacion222
             Else
                 dtCodigo = SentOrdenFabricacion222.DsRecorrerCodigoSucursalPertenece(EmpCodigo, SucCodigoPertenece)
             End If
-            dtCodigo = SentOrdenFabricacion222.DsRecorrerCodigo(EmpCodigo)
             AsignarDataBinds()
             ' Cleared so later navigation reuses the loaded list without querying again.
             CargarDatos = False
@@ -146,8 +145,8 @@ Partial Public Class FrmOrdenfabricacion222
         TextBox1.DataBindings.Add(New Binding("Text", dtCodigo, "CODORDENFABRICACION"))
         dtDescripcion.Rows.Clear()
 
-        ' Val gives 0 when the Tag is empty or not numeric.
-        dtDescripcion = SentOrdenFabricacion222.DsRecorrerDescripcion(Val(TextBox1.Tag))
+        ' Val gives 0 when the Text is empty or not numeric.
+        dtDescripcion = SentOrdenFabricacion222.DsRecorrerDescripcion(Val(TextBox1.Text))
 
 
         'Cabecera del comprobante
