@@ -38,13 +38,13 @@ Partial Public Class frmPedidoNoCubierto
                     End If
                 End If
                 If nodos.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    ' The stored value is passed to Color.FromName, which is the form ColorChanged
-                    ' writes through Color.Name.
-                    Me.TopLeftColor.Color = Color.FromName(nodos.Attributes.GetNamedItem("value").Value.ToString)
+                    ' The stored value is the form ColorChanged writes through Color.Name: a known
+                    ' colour name or a hexadecimal ARGB value.
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodos.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
                 If nodos.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    Me.BottomRightColor.Color = Color.FromName(nodos.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodos.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
@@ -77,11 +77,11 @@ Partial Public Class frmPedidoNoCubierto
                     End If
                 End If
 
-                If nodos.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
+                If Not color1 Is Nothing AndAlso nodos.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
                     nodos.Attributes.GetNamedItem("value").Value = color1
                 End If
 
-                If nodos.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
+                If Not color2 Is Nothing AndAlso nodos.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
                     nodos.Attributes.GetNamedItem("value").Value = color2
                 End If
             End If
