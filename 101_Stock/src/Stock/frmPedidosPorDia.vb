@@ -306,7 +306,7 @@ Partial Public Class frmPedidosPorDia
 
     Private Sub TextBox2_Validated(sender As Object, e As System.EventArgs) Handles TextBox2.Validated
         If TextBox2.Text <> "" Then
-            TextBox2.Tag = funcion.Descripcion_Tabla("CODDIAS", "CIRCUITODIAS", "CODDIAS", TextBox2.Text, EmpCodigo)
+            TextBox2.Tag = funcion.Descripcion_Tabla("CODDIAS", "CIRCUITODIAS", "NUMDIAS", TextBox2.Text, EmpCodigo)
             ' A Tag of 0 is taken as "day not found". Focus goes back so the user corrects it.
             If TextBox2.Tag = 0 Then
                 Mensaje("Debe ingresar el Día correcto!!", Nothing)
@@ -319,8 +319,8 @@ Partial Public Class frmPedidosPorDia
 
     Private Sub TextBox1_Validated(sender As Object, e As System.EventArgs) Handles TextBox1.Validated
         If TextBox1.Text <> "" Then
-            ' The typed text is matched against CODDIAS. A Tag of 0 is taken as "day not found".
-            TextBox1.Tag = funcion.Descripcion_Tabla("CODDIAS", "CIRCUITODIAS", "CODDIAS", TextBox1.Text, EmpCodigo)
+            ' The typed text is matched against NUMDIAS. A Tag of 0 is taken as "day not found".
+            TextBox1.Tag = funcion.Descripcion_Tabla("CODDIAS", "CIRCUITODIAS", "NUMDIAS", TextBox1.Text, EmpCodigo)
             If TextBox1.Tag = 0 Then
                 Mensaje("Debe ingresar el Día correcto!!", Nothing)
                 TextBox1.Focus()
