@@ -50,7 +50,7 @@ Partial Public Class frmPedidosPorDistancia
         ' Date is taken from the date picker and time from the time picker. The server must read
         ' this text in the same day/month order the client culture writes it.
         _desde = dtpDesdeFecha.Value.ToString.Substring(0, 10) & " " & dtpDesdeHora.Value.ToShortTimeString
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToShortTimeString
+        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
 
         lblCantidad.Text = ""
         lblTotal.Text = ""
@@ -91,8 +91,8 @@ Partial Public Class frmPedidosPorDistancia
         _query = _query.Replace("@1", _desde)
         _query = _query.Replace("@2", _hasta)
 
-        ' An empty Tag means no salesperson filter. The Tag holds CODVENDEDOR and is appended
-        ' without quotes.
+        ' An empty Tag means no salesperson filter. The Tag holds CODVENDEDOR, or NULL for an
+        ' unknown number, and is appended without quotes.
         If lblVendedor.Tag <> "" Then
             _querypre = _querypre.Replace("@3", "AND p.CODVENDEDOR = " & lblVendedor.Tag)
             _querynot = _querynot.Replace("@3", "AND p.CODVENDEDOR = " & lblVendedor.Tag)
@@ -126,6 +126,7 @@ Partial Public Class frmPedidosPorDistancia
 
     Private Sub btnLimpiar_Click(sender As Object, e As EventArgs) Handles btnLimpiar.Click
         Limpiar()
+        ActualizarInformacion()
     End Sub
 
     Private Sub dtpDesdeFecha_ValueChanged(sender As Object, e As EventArgs) Handles dtpDesdeFecha.ValueChanged
@@ -141,12 +142,12 @@ Partial Public Class frmPedidosPorDistancia
     End Sub
 
     Private Sub dtpHastaFecha_ValueChanged(sender As Object, e As EventArgs) Handles dtpHastaFecha.ValueChanged
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToShortTimeString
+        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
         ActualizarInformacion()
     End Sub
 
     Private Sub dtpHastaHora_ValueChanged(sender As Object, e As EventArgs) Handles dtpHastaHora.ValueChanged
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToShortTimeString
+        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
         ActualizarInformacion()
     End Sub
 
@@ -159,6 +160,7 @@ Partial Public Class frmPedidosPorDistancia
             ' the key are looked up. Doubling quotes keeps the typed text inside the SQL literal.
             lblVendedor.Text = funcion.ExecuteScalar("select rtrim(isnull(DESVENDEDOR, '')) from VENDEDOR where NUMVENDEDOR = '" & txtVendedor.Text.Replace("'", "''") & "' ")
             lblVendedor.Tag = funcion.ExecuteScalar("select CODVENDEDOR from VENDEDOR where NUMVENDEDOR = '" & txtVendedor.Text.Replace("'", "''") & "' ")
+            If String.IsNullOrEmpty(Convert.ToString(lblVendedor.Tag)) Then lblVendedor.Tag = "NULL"
         End If
         ActualizarInformacion()
     End Sub
@@ -170,6 +172,7 @@ Partial Public Class frmPedidosPorDistancia
         Else
             lblCliente.Text = funcion.ExecuteScalar("select rtrim(isnull(APELLIDO, '')) from CLIENTES where NUMCLIENTE = '" & txtCliente.Text.Replace("'", "''") & "' ")
             lblCliente.Tag = funcion.ExecuteScalar("select CODCLIENTE from CLIENTES where NUMCLIENTE = '" & txtCliente.Text.Replace("'", "''") & "' ")
+            If String.IsNullOrEmpty(Convert.ToString(lblCliente.Tag)) Then lblCliente.Tag = "NULL"
         End If
         ActualizarInformacion()
     End Sub
