@@ -38,10 +38,10 @@ Partial Public Class frmPedidosPorEnvio
 
         ' Rebuilt here because ValueChanged fires only when a value really changes. On first load
         ' the fields would otherwise keep their initial "". The first ten characters of the
-        ' culture-formatted date form the date part. ToShortTimeString drops the seconds, so a
-        ' bound of 14:30:45 becomes 14:30.
+        ' culture-formatted date form the date part. The seconds are dropped, so the from-bound
+        ' 14:30:45 becomes 14:30 and the to-bound 14:30:59.997, the end of its minute.
         _desde = dtpDesdeFecha.Value.ToString.Substring(0, 10) + " " + dtpDesdeHora.Value.ToShortTimeString
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) + " " + dtpHastaHora.Value.ToShortTimeString
+        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) + " " + dtpHastaHora.Value.ToString("HH:mm") + ":59.997"
 
         lblCantidad.Text = ""
         lblTotal.Text = ""
@@ -80,8 +80,8 @@ Partial Public Class frmPedidosPorEnvio
             sqlTotal = sqlTotal.Replace("@4", "")
         End If
 
-        lblCantidad.Text = funcion.Ponerpuntos(funcion.ExecuteScalar(sqlCantidad))
-        lblTotal.Text = funcion.Ponerpuntos(funcion.ExecuteScalar(sqlTotal))
+        lblCantidad.Text = funcion.Ponerpuntos(funcion.ExecuteScalar("select sum(Cantidad) from (" & sqlCantidad & ") t"))
+        lblTotal.Text = funcion.Ponerpuntos(funcion.ExecuteScalar("select sum(Total) from (" & sqlTotal & ") t"))
     End Sub
 
     Private Sub btnLimpiar_Click(sender As Object, e As EventArgs) Handles btnLimpiar.Click
@@ -103,12 +103,12 @@ Partial Public Class frmPedidosPorEnvio
     End Sub
 
     Private Sub dtpHastaFecha_ValueChanged(sender As Object, e As EventArgs) Handles dtpHastaFecha.ValueChanged
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) + " " + dtpHastaHora.Value.ToShortTimeString
+        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) + " " + dtpHastaHora.Value.ToString("HH:mm") + ":59.997"
         ActualizarInformacion()
     End Sub
 
     Private Sub dtpHastaHora_ValueChanged(sender As Object, e As EventArgs) Handles dtpHastaHora.ValueChanged
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) + " " + dtpHastaHora.Value.ToShortTimeString
+        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) + " " + dtpHastaHora.Value.ToString("HH:mm") + ":59.997"
         ActualizarInformacion()
     End Sub
 
