@@ -23,6 +23,7 @@ Partial Public Class frmTransferenciaEntrega
     ''' It is an Integer, so a fractional total is rounded.
     ''' </summary>
     Private bandera As Integer = 1
+    Private reemplazoLimpio As Boolean = False
     Public sentControlador As New SentControlador.SentControlador
     ''' <summary>
     ''' The date of the transfer chosen with '*', as dd/mm/yyyy text, or empty.
@@ -64,6 +65,7 @@ Partial Public Class frmTransferenciaEntrega
         txtNroComprobante.Text = ""
         txtNroComprobante.Tag = 0
         lblComprobante.Text = ""
+        FechaCompro = ""
         txt_Preparador.Text = ""
         txt_Preparador.Tag = 0
         lblPreparador.Text = ""
@@ -456,6 +458,11 @@ Partial Public Class frmTransferenciaEntrega
             MakeStyle()
         Catch ex As Exception
             Dim x = ex.ToString
+            ds.Clear()
+            txtNroComprobante.Tag = 0
+            HabilitarCabecera(True)
+            HabilitarDetalle(False)
+            Mensaje(ex.Message, WinPopup1)
         End Try
     End Sub
 
@@ -613,6 +620,7 @@ Partial Public Class frmTransferenciaEntrega
             Dim result As DialogResult = MessageBox.Show("Este producto no se encuentra en la factura,¿Desea reemplazarlo?", "Pregunta",
                                                          MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             If result = DialogResult.Yes Then
+                reemplazoLimpio = False
                 PanelReemplazo.Visible = True
                 txtCodCorrecto.Focus()
             Else
@@ -849,14 +857,17 @@ Partial Public Class frmTransferenciaEntrega
         For I = 0 To d.Rows.Count - 1
             ' Any mismatch adds the same single warning line, not one line per product.
             If d.Rows(I)("CANT_ENTREGADA") <> d.Rows(I)("CANTIDAD") Then Cadena = "La cantidad entregada no es igual a la cantidad a entregar" & vbNewLine
-            If d.Rows(I)(bandera) = False Then bandera = 0
+            If d.Rows(I)("ENTREGADO") = False Then bandera = 0
         Next
 
         Dim frm As New frmMensaje
         frm.lblMensaje.Text = Cadena & "¿Desea guardar las entregas de estos productos?"
         frm.ShowDialog()
         frm.cmdSi.Focus()
-        If frm.DialogResult = DialogResult.Cancel Then Exit Sub
+        If frm.DialogResult = DialogResult.Cancel Then
+            frm.Dispose()
+            Exit Sub
+        End If
         frm.Dispose()
 
         If RegistroGrabado(txtNroComprobante.Tag) = 0 Then
@@ -914,8 +925,8 @@ Partial Public Class frmTransferenciaEntrega
     End Sub
 
     ''' <summary>
-    ''' FechaCompro is not updated here, so Validated reuses the date from the last '*' transfer
-    ''' search, if any.
+    ''' FechaCompro and the voucher type key are taken from the chosen transfer, so Validated
+    ''' requeries with them.
     ''' </summary>
     Public Sub Buscar()
 
@@ -929,6 +940,8 @@ Partial Public Class frmTransferenciaEntrega
             txtNroComprobante.Tag = Campo_clave_tablas
             txtNroComprobante.Text = Campo_numero_tablas
             lblComprobante.Text = Campo_descripcion_tablas
+            FechaCompro = Campo_descripcion_tablas
+            txtTipoComprobante.Tag = sentFuncion.ExecuteScalar("SELECT CODCOMPROBANTE FROM TRANFERENCIA WHERE CODTRANSFERENCIA = " & Campo_clave_tablas)
             ' The Tag is already set, but Validated recomputes it from the number and voucher
             ' type.
             txtNroComprobante_Validated(Nothing, Nothing)
@@ -1289,10 +1302,12 @@ Partial Public Class frmTransferenciaEntrega
     End Sub
 
     ''' <summary>
-    ''' Paint runs on every repaint, so any repaint of the panel clears the entered code and its
-    ''' Tag.
+    ''' The first repaint after the panel is shown clears the entered code and its Tag; later
+    ''' repaints keep them.
     ''' </summary>
     Private Sub PanelReemplazo_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs) Handles PanelReemplazo.Paint
+        If reemplazoLimpio Then Exit Sub
+        reemplazoLimpio = True
         txtCodCorrecto.Text = ""
         txtCodCorrecto.Tag = 0
         txtCodCorrecto.Focus()
