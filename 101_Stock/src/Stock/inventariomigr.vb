@@ -32,6 +32,7 @@ Partial Public Class inventariomigr
     Dim _25, _26, _27 As String
     Dim Color1 As String
     Dim Color2 As String
+    Dim HojasLeidas As New System.Collections.Generic.List(Of String)
 
     Public Sub New()
         MyBase.New()
@@ -136,6 +137,7 @@ Partial Public Class inventariomigr
             Dim Tarea2 As New System.Threading.Thread(AddressOf Me.LeerOtroT)
             Tarea2.Start()
             Tarea2.Join()
+            Call CargarHojas()
             Me.Refresh()
 
         End If
@@ -146,7 +148,21 @@ Partial Public Class inventariomigr
 
     Private Sub LeerOtroT()
 
+        HojasLeidas.Clear()
         Call Leerotro(directorio)
+
+    End Sub
+
+    Private Sub CargarHojas()
+
+        For Each nombre As String In HojasLeidas
+            Me.FlatComboBox1.Items.Add(nombre)
+        Next
+        ' Every workbook has at least one sheet, so index 0 exists once the file has opened.
+        If HojasLeidas.Count > 0 Then
+            Me.FlatComboBox1.SelectedIndex = 0
+        End If
+        HojasLeidas.Clear()
 
     End Sub
 
@@ -170,7 +186,8 @@ Partial Public Class inventariomigr
     End Function
 
     Private Sub Leerotro(ByVal PathLibro As String)
-        Me.Refresh()
+        On Error GoTo errsub
+        If Not Me.InvokeRequired Then Me.Refresh()
 
         Dim appxls As Object = CreateObject("Excel.Application")
         Dim libroxls As Object
@@ -194,7 +211,7 @@ Partial Public Class inventariomigr
 
                 libroxls.Select()
 
-                Me.FlatComboBox1.Items.Add(libroxls.Name)
+                HojasLeidas.Add(libroxls.Name)
 
             Next i
 
@@ -206,9 +223,6 @@ Partial Public Class inventariomigr
 
         libroxls = Nothing
         appxls = Nothing
-
-        ' Every workbook has at least one sheet, so index 0 exists once the file has opened.
-        Me.FlatComboBox1.SelectedIndex = 0
 
         Exit Sub
 
@@ -314,7 +328,8 @@ errsub:
     End Sub
 
     Private Sub cmdCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancelar.Click
-        Call LeerArchivo(TextBox1.Text, FlatComboBox1.Text, "")
+        Me.DialogResult = DialogResult.Cancel
+        Me.Close()
     End Sub
 
     Private Sub LeerArchivoT()
@@ -490,9 +505,12 @@ errsub:
 
                 Catch ex As Exception
                     Diagnostics.Debug.WriteLine(ex.ToString)
+                    MsgBox(ex.Message & Environment.NewLine & lista, MsgBoxStyle.Critical)
                 End Try
 
-                Dim ArmarNotepad As Integer = Shell("Notepad.exe " & archivocrear, AppWinStyle.NormalFocus)
+                If File.Exists(archivocrear) Then
+                    Dim ArmarNotepad As Integer = Shell("Notepad.exe " & archivocrear, AppWinStyle.NormalFocus)
+                End If
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -578,9 +596,11 @@ errsub:
 
         If directorio = "" Then
         Else
+            FlatComboBox1.Items.Clear()
             Dim Tarea2 As New System.Threading.Thread(AddressOf Me.LeerOtroT)
             Tarea2.Start()
             Tarea2.Join()
+            Call CargarHojas()
             Me.Refresh()
         End If
 
