@@ -6,7 +6,7 @@ Namespace stock
 ''' Plain fields with no validation or reset; numbers start at zero, and strings and the table stay
 ''' Nothing until assigned.
 ''' </summary>
-Public Class parametros
+Partial Public Class parametros
 
     Public Nivel As Integer
     Public CodUsurio As Integer
