@@ -147,6 +147,7 @@ Partial Public Class productosplanilla
         Catch
         Finally
             If Not Brocha Is Nothing Then
+                Brocha.Dispose()
             End If
         End Try
     End Sub
@@ -202,6 +203,7 @@ Partial Public Class productosplanilla
     ''' FlatComboBox1, then quits Excel.
     ''' </summary>
     Private Sub Leerotro(ByVal PathLibro As String)
+        On Error GoTo ErrLeer
         Me.Refresh()
         Dim objetoExcel As Object
         objetoExcel = CreateObject("Excel.Application")
@@ -238,6 +240,7 @@ Partial Public Class productosplanilla
         FlatComboBox1.SelectedIndex = 0
         Exit Sub
 
+ErrLeer:
         MsgBox(Err.Description)
 
         On Error Resume Next
@@ -536,10 +539,10 @@ Partial Public Class productosplanilla
                         End If
                         ' A row with a blank description is logged and skipped.
                         If tres.Trim <> "" Then ' la descripcion del producto
-                            ' This looks up the article number uno in the CODIGOBARRA column. A
+                            ' This looks up the article number uno in the CODIGOORIGINAL column. A
                             ' match sends the row to the "already exists" branch at the bottom,
                             ' which only ensures the branch stock row.
-                            If funcion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", uno, EmpCodigo) <= 0 Then  'el codigo de barra
+                            If funcion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOORIGINAL", uno, EmpCodigo) <= 0 Then  'el codigo original
                                 'insertando familia
                                 If cuatro = "Z" Then
                                     ' Family rule, repeated for brand, line, category group,
@@ -782,7 +785,7 @@ Partial Public Class productosplanilla
                                                     'insertamos el cod ori..por que no exite en la sucursal
                                                     ProductoSucursal.Insertar(varproductocodigooriginal, sucursal, "", "", "", "", "getdate()", "", "", once, doce, UsuCodigo, EmpCodigo)
                                                     mensaje &= ">>> En fila: " & i + 1 & ">>> INSERTADO REGISTRO EN PRODUCTOSUCURSAL! CON PRODUCTO [" & tres & "] Y SUCURSAL [" & hoja & "]<<<" & System.Environment.NewLine
-                                                Else
+                                                ElseIf varproductocodigooriginal <> 0 Then
                                                     'modificamos el registro.. por q ya existe..
                                                     ProductoSucursal.Actualizar(CLng(varproductocodigooriginal), CLng(sucursal), CLng(once), CLng(doce), UsuCodigo, EmpCodigo)
                                                     mensaje &= ">>> En fila: " & i + 1 & ">>> MODIFICADO REGISTRO EN PRODUCTOSUCURSAL! CON PRODUCTO [" & tres & "] Y SUCURSAL [" & hoja & "]<<<" & System.Environment.NewLine
@@ -985,17 +988,16 @@ Partial Public Class productosplanilla
     End Sub
 
     ''' <summary>
-    ''' Reloads the sheet list for a typed path. Join blocks the UI thread until the worker
-    ''' finishes, so the form stays unresponsive while Excel runs.
+    ''' Reloads the sheet list for a typed path. The list is read on the UI thread, so the form
+    ''' stays unresponsive while Excel runs.
     ''' </summary>
     Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
         Dim t1 As System.Threading.Thread
         directorio = TextBox1.Text
         If directorio <> "" Then
 
-            t1 = New System.Threading.Thread(AddressOf LeerOtroT)
-            t1.Start()
-            t1.Join()
+            FlatComboBox1.Items.Clear()
+            Leerotro(directorio)
             Me.Refresh()
         End If
 
