@@ -68,7 +68,7 @@ Partial Public Class CompraCOPIAFennobex
                     If ClienteTpy <> "0" Then
                         Mensaje("El número de TPY " & ClienteTpy & " ya existe en su stock")
                         Dim J1 As Long = J - 1
-                        If funcion.Validar_Tabla("NUMPTY", "TPYSTOCK", "NUMPTY = '" & J1 & "' AND CODSUCURSAL = " & Me.TextBox2.Tag & " AND ESTADO = 0 AND CODPRODUCTO = " & Me.TextBox9.Tag & " ----", "", EmpCodigo) = "0" Then
+                        If J > I AndAlso funcion.Validar_Tabla("NUMPTY", "TPYSTOCK", "NUMPTY = '" & J1 & "' AND CODSUCURSAL = " & Me.TextBox2.Tag & " AND ESTADO = 0 AND CODPRODUCTO = " & Me.TextBox9.Tag & " ----", "", EmpCodigo) = "0" Then
                             Me.TextBox20.Text = J1
                             Exit For
                         Else
