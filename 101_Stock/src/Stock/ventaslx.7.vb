@@ -275,6 +275,7 @@ Partial Public Class VentasLX
         Else
             Me.cmdGrabar.Focus()
         End If
+        frm.Dispose()
 
     End Sub
 
@@ -520,7 +521,6 @@ Partial Public Class VentasLX
     End Sub
     Private Sub TextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
         Dim Key As Short = Asc(e.KeyChar)
-        If Key <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
         If Key = 13 Then
             ' Enter skips the date and goes straight to saving when lblPedido.Tag holds a nonzero
             ' order code.
