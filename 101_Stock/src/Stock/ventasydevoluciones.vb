@@ -48,8 +48,8 @@ Partial Public Class ventasydevoluciones
 #Region "contiene el color de fondo"
     ''' <summary>
     ''' Refresh repaints the gradient with the new colours. Color.Name gives a known colour's name,
-    ''' such as SteelBlue, or a custom colour's ARGB value in hex, which Color.FromName in
-    ''' Configuraciones does not turn back into that colour.
+    ''' such as SteelBlue, or a custom colour's ARGB value in hex, which Funcion.AColor in
+    ''' Configuraciones turns back into that colour.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
@@ -118,12 +118,12 @@ Partial Public Class ventasydevoluciones
                     End If
                 End If
                 If xmlnode.Attributes.GetNamedItem("key").Value = "ventasydevolucionesColor1" Then           'Color Form ventasydevoluciones
-                    ' An unknown colour name gives a colour with all components zero rather than
-                    ' an error.
-                    TopLeftColor.Color = System.Drawing.Color.FromName(xmlnode.Attributes.GetNamedItem("value").Value.ToString)
+                    ' An unknown colour name that is not a hex ARGB value gives a colour with all
+                    ' components zero rather than an error.
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(xmlnode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If xmlnode.Attributes.GetNamedItem("key").Value = "ventasydevolucionesColor2" Then           'Color Form ventasydevoluciones
-                    BottomRightColor.Color = System.Drawing.Color.FromName(xmlnode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(xmlnode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
 
@@ -550,6 +550,7 @@ Partial Public Class ventasydevoluciones
 
 
         Catch ex As Exception
+            Mensaje(ex.Message)
         End Try
     End Sub
 
@@ -575,7 +576,7 @@ Partial Public Class ventasydevoluciones
         ' Inserts the separators for dd/mm/yyyy. At lengths 2 and 5 a slash is appended before the
         ' key lands, so typing 0503 gives 05/03, and the next digit gets another slash first. A
         ' typed / at those positions is not doubled.
-        If k <> 8 And (txtdesdefaecha.Text.Length = 2 Or txtdesdefaecha.Text.Length = 5) And e.KeyChar <> "/" Then
+        If k <> 8 And k <> 0 And k <> 13 And (txtdesdefaecha.Text.Length = 2 Or txtdesdefaecha.Text.Length = 5) And e.KeyChar <> "/" Then
             txtdesdefaecha.AppendText("/")
         End If
         If k = 13 Then
@@ -623,9 +624,11 @@ Partial Public Class ventasydevoluciones
                 txtdesdevendedor.Tag = sentFuncion.ExecuteScalar("SELECT CODVENDEDOR FROM VENDEDOR WHERE NUMVENDEDOR = '" & TextoSql(numero) & "'")
                 Label23.Text = descripcion
             Else
-                ' Unlike the brand and product handlers, this does not clear the description
-                ' label, so a rejected code leaves the previous description showing.
+                ' Like the brand and product handlers, this clears the description label, and
+                ' also resets the Tag.
                 txtdesdevendedor.Text = ""
+                txtdesdevendedor.Tag = 0
+                Label23.Text = ""
             End If
         Catch ex As Exception
         End Try
