@@ -114,7 +114,7 @@ Partial Public Class barcodeForm
             DescripionLabel.Text = Trim(parttemp0(listnum).partname0)
 
         End If
-        Me.DescripionLabel.Width = 3.935 * (Val(WidthBox.Text) - Val(leftMarginBox.Text) - Val(leftMarginBox.Text))
+        Me.DescripionLabel.Width = 3.935 * (Val(WidthBox.Text) - Val(leftMarginBox.Text) - Val(RightMarginBox.Text))
         Me.DescripionLabel.Height = Val(DescriptionCombo.Text) * 3
         If Val(barHeightBox.Text) < 2 Or Val(barHeightBox.Text) > 15 Then barHeightBox.Text = "8"
         ' A bar height of 8 gives 8 × 3.935 × 13 = 409.24, stored as 409. Values outside 2 to 15
