@@ -116,6 +116,7 @@ Partial Public Class catsuppform
         listcats.Columns(sort).Text = Mid(listcats.Columns(sort).Text, 2, Len(listcats.Columns(sort).Text) - 1)
         sort = (e.Column)
         listcats.Columns(sort).Text = "*" + listcats.Columns(sort).Text
+        If listcats.FocusedItem Is Nothing Then Exit Sub
         listindex = listcats.FocusedItem.Index
         ' The focused record's number is saved so resetlistall can select the same record after
         ' re-sorting.
@@ -145,9 +146,9 @@ Partial Public Class catsuppform
             Exit Sub
         End If
         If e.KeyData = Keys.Space Then keysfind = ""
-        ' Only KeyValue 48 to 122 extends the search. Space clears the buffer and then exits here,
+        ' Only KeyValue 48 to 90 extends the search. Space clears the buffer and then exits here,
         ' since 32 is below 48.
-        If e.KeyValue > 122 Or e.KeyValue < 48 Then Exit Sub
+        If e.KeyValue > 90 Or e.KeyValue < 48 Then Exit Sub
         keysfind = UCase(keysfind + Chr(e.KeyValue))
         First = 0
         ' This stops the ListView's own key handling, so only this search moves the selection.
@@ -183,6 +184,7 @@ newlook:
 
     End Sub
     Private Sub okbut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles okbut.Click
+        If listcats.FocusedItem Is Nothing Then Exit Sub
         listindex = listcats.FocusedItem.Index
         If catlistType = 0 Then
             listrecnum = Val(custaray0(listindex + 1).custnum0)
