@@ -349,8 +349,9 @@ finished:
                     TextLongprint(e, barcode0(J).Bpartname0, stkWidth - LeftMargin - rightMargin, x + LeftMargin, y + DescriptionTop, 2, PFontSize * 1.5, 0)
                 End If
                 If barcodeForm.showboxCk.Checked = True Then
-                    Dim myPen As New Pen(Drawing.Color.Black, 0.2F)
-                    e.Graphics.DrawRectangle(myPen, x + alinex, y + aliney, stkWidth, stkHeight)
+                    Using myPen As New Pen(Drawing.Color.Black, 0.2F)
+                        e.Graphics.DrawRectangle(myPen, x + alinex, y + aliney, stkWidth, stkHeight)
+                    End Using
                 End If
                 column = column + 1
                 J = J + 1
