@@ -81,12 +81,14 @@ Partial Public Class listForm
         PFontItalic = False
         startY = startY + 5
         PFontSize = 8
-        costtot = 0
-        exsoldtot = 0
-        costtot2 = 0
-        exsoldtot2 = 0
-        costtot3 = 0
-        exsoldtot3 = 0
+        If J = 1 Then
+            costtot = 0
+            exsoldtot = 0
+            costtot2 = 0
+            exsoldtot2 = 0
+            costtot3 = 0
+            exsoldtot3 = 0
+        End If
         ' J persists between calls, so each page resumes at the category after the last one
         ' printed. The current year's categories sit at 1 to 50, the year before at 51 to 100 and
         ' two years back at 101 to 150.
