@@ -66,11 +66,11 @@ Partial Public Class listForm
         End If
         ' The ex-retail column needs S < 700, the later ones S < 710. With wholesale, bulk and
         ' trade all ticked, S is 705 here, so ex-retail is dropped but retail still prints at 705.
-        If partInputForm.RetailCk.Checked And S < 700 Then
+        If RetailCk.Checked And S < 700 Then
             PrintText(e, "ExRetail", S, T, False)
             S = S + 75
         End If
-        If partInputForm.RetailCk.Checked And S < 710 Then
+        If RetailCk.Checked And S < 710 Then
             PrintText(e, "  Retail", S, T, False)
             S = S + 75
         End If
