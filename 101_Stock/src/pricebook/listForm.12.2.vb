@@ -18,8 +18,10 @@ Partial Public Class listForm
             printselect = MsgBox("Press YES to print Selected Items Only" + Chr(13) + "Press NO to print All items.", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "More than one Item was selected")
             If printselect = vbCancel Then Exit Sub
             ' Any answer but Yes stores 0, so later tests against vbYes fall through to all items.
-            ' With one or no item selected, printselect keeps the value it last had.
+            ' With one or no item selected, printselect is set to 0, so all items print.
             If printselect <> vbYes Then printselect = 0
+        Else
+            printselect = 0
         End If
 
         ' stockall copies the MsgBox codes: 6 (Yes) when non-stock items are included, 7 (No)
@@ -207,10 +209,10 @@ Partial Public Class listForm
         utilform.PrintPanel.Visible = True
         utilform.ShowDialog()
         Me.BringToFront()
-        ' cost is reused here. Each entry from 1 to temparayENDI now holds that part's SuppAct0
+        ' cost is reused here. Each entry from 1 to partarayENDI now holds that part's SuppAct0
         ' value instead of a 1 selection flag.
         Q = 1
-        Do While Q <= temparayENDI
+        Do While Q <= partarayENDI
             cost(Q) = Val(part0(Q).SuppAct0)
             Q = Q + 1
         Loop
@@ -220,7 +222,7 @@ Partial Public Class listForm
         ' still prints.
         Try
             If K = 3 Then
-                response = MsgBox("It is recommended to clear all old export files before doing a new Export" & vbCr & vbCr & "Press Yes to Clear Files", MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Export")
+                response = MsgBox("It is recommended to clear all old export files before doing a new Export" & vbCr & vbCr & "Press Yes to Clear Files", MsgBoxStyle.Critical + MsgBoxStyle.YesNo, "Export")
                 ' Kill takes a wildcard here, so every file in this computer's documents folder is
                 ' deleted, not only earlier export files.
                 If response = vbYes Then Kill(NetPath & "documents\computer" & computer & "\*.*")
