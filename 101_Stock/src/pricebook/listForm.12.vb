@@ -119,6 +119,7 @@ Partial Public Class listForm
                 ' The thin outline shows the sticker bounds, which helps line up the sheet.
                 Dim cs As New Pen(Color.Black, 0.2)
                 e.Graphics.DrawRectangle(cs, sepx + alinex, sepy + aliney, stkWidth, stkHeight)
+                cs.Dispose()
             End If
             columct += 1
             J += 1
