@@ -29,6 +29,7 @@ Partial Public Class listForm
             suppck.Checked = False
             catck.Checked = False
             Findallbut_Click(Nothing, Nothing)
+            Exit Sub
         End If
 
         If buildtag = 1 Then 'Building a build... Check for same number
@@ -249,6 +250,7 @@ Partial Public Class listForm
             partrec0.recordNum0 = Format(copyarayENDI, "####0") ' SERIAL NUMBER OF PARTS FILE
             partrec0.OnOrder0 = "0"
             partrec0.backord0 = "0"
+            partcopy0(copyarayENDI) = partrec0
 
             saveone(TOFILENAME & ".Pbr", 0, copyarayENDI, 1, 448)
             ' SAVE AN UPDATED RECORD iNTO ARRAY AND FILEArea.
