@@ -516,16 +516,6 @@ NoPict:
     Sub BuildBut_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The title is kept in caption before the form switches to build mode.
         caption = toplabel.Text
-        ' Editing buttons are switched off while a build is started from this list.
-        Me.exitbut.Text = "&Return"
-        addbut.Enabled = False
-        changebut.Enabled = False
-        deletebut.Enabled = False
-        undeletebut.Enabled = False
-        barcodebut.Enabled = False
-        printBut.Enabled = False
-        BuildBut.Enabled = False
-        docBut.Enabled = False
         If Me.Listall.Items.Count = 0 Then
             MsgBox("No Items In List ")
             Exit Sub
@@ -541,6 +531,16 @@ NoPict:
             MsgBox("Record is not selected with Focus or More than one was selected.  Please Re-Select!", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
+        ' Editing buttons are switched off while a build is started from this list.
+        Me.exitbut.Text = "&Return"
+        addbut.Enabled = False
+        changebut.Enabled = False
+        deletebut.Enabled = False
+        undeletebut.Enabled = False
+        barcodebut.Enabled = False
+        printBut.Enabled = False
+        BuildBut.Enabled = False
+        docBut.Enabled = False
         Me.Cursor = Cursors.WaitCursor
         listnum = listindex + 1
         listnumber = listnum
