@@ -61,11 +61,11 @@ Partial Public Class listForm
         ' restore. Index 0 is taxyear, 1 the year before and 2 two years back. Trim strips the
         ' leading space Str puts on a positive number.
         loadone(FILENAME & taxyear & ".Pbs", 0, partrecnum, 8, saleLn)
-        salefileDEL0(0).salesmonth0 = salefileRec0.salesmonth0
+        salefileDEL0(0).salesmonth0 = salefileRec0.salesmonth0.Clone()
         loadone(FILENAME & Trim(Str(Val(taxyear) - 1)) & ".Pbs", 0, partrecnum, 8, saleLn)
-        salefileDEL0(1).salesmonth0 = salefileRec0.salesmonth0
+        salefileDEL0(1).salesmonth0 = salefileRec0.salesmonth0.Clone()
         loadone(FILENAME & Trim(Str(Val(taxyear) - 2)) & ".Pbs", 0, partrecnum, 8, saleLn)
-        salefileDEL0(2).salesmonth0 = salefileRec0.salesmonth0
+        salefileDEL0(2).salesmonth0 = salefileRec0.salesmonth0.Clone()
         clearpart(partrec0)
         part0(partrecnum) = partrec0
         saveone(FILENAME & ".Pbr", partarayENDI, partrecnum, 1, 448)
