@@ -62,16 +62,21 @@ again:
             Listall.Columns(sort).Text = Mid$(Listall.Columns(sort).Text, 2, Len(Listall.Columns(sort).Text) - 1)
             sort = 1
             Listall.Columns(sort).Text = "*" + Listall.Columns(sort).Text
-            listindex = Listall.FocusedItem.Index
-            listnum = listindex + 1
-            partrecnum = Val(parttemp0(listnum).recordNum0)
+            If Listall.FocusedItem IsNot Nothing Then
+                listindex = Listall.FocusedItem.Index
+                listnum = listindex + 1
+                partrecnum = Val(parttemp0(listnum).recordNum0)
+            End If
             resetlistall()
             Listall.Focus()
         End If
         keysfind = keysfind + e.KeyChar
         ' Ipos keeps the last matched position between keystrokes, so if that part still matches
         ' the longer prefix the scan is skipped.
-        If Mid$(UCase(parttemp0(Ipos).partnum0), 1, Len(keysfind)) = UCase(keysfind) Then GoTo finded
+        If Ipos >= 1 AndAlso Ipos <= temparayENDI AndAlso Mid$(UCase(parttemp0(Ipos).partnum0), 1, Len(keysfind)) = UCase(keysfind) Then
+            listnum = Ipos
+            GoTo finded
+        End If
 
         For Ipos = 1 To temparayENDI
 
@@ -215,13 +220,13 @@ finded:
         UNDELETE0 = partrec0
         delnum = partrecnum
         Call loadone(FILENAME + taxyear + ".Pbs", 0, partrecnum, 8, saleLn)
-        salefileDEL0(0).salesmonth0 = salefileRec0.salesmonth0
+        salefileDEL0(0).salesmonth0 = salefileRec0.salesmonth0.Clone()
         ' Str gives a leading space that Trim removes, e.g. taxyear "10" reads the files for years
         ' 10, 9 and 8.
         Call loadone(FILENAME + Trim(Str(Val(taxyear) - 1)) + ".Pbs", 0, partrecnum, 8, saleLn)
-        salefileDEL0(1).salesmonth0 = salefileRec0.salesmonth0
+        salefileDEL0(1).salesmonth0 = salefileRec0.salesmonth0.Clone()
         Call loadone(FILENAME + Trim(Str(Val(taxyear) - 2)) + ".Pbs", 0, partrecnum, 8, saleLn)
-        salefileDEL0(2).salesmonth0 = salefileRec0.salesmonth0
+        salefileDEL0(2).salesmonth0 = salefileRec0.salesmonth0.Clone()
         clearpart(partrec0)
         part0(partrecnum) = partrec0
         Call saveone(FILENAME + ".Pbr", partarayENDI, partrecnum, 1, 448)
