@@ -67,7 +67,9 @@ Lx3:
             Gtot = 0
 
             ' Print raises PrintPage once per page until a report routine sets pageNum to 0.
+            Err.Clear()
             PrintDocument1.Print()
+            If Err.Number <> 0 Then MsgBox("Error in print or export " & Str(Err.Number) & " " & Err.Description)
             start = 0
             Cursor = System.Windows.Forms.Cursors.Default
             ' doctype 28 must not loop back. K would still be 1 and the report would print again
@@ -258,8 +260,10 @@ L2:
             End While
 
             Focus()
+            Err.Clear()
             rareGraph.EndPage()
             rareGraph.EndDoc()
+            If Err.Number <> 0 Then MsgBox("Error in print or export " & Str(Err.Number) & " " & Err.Description)
 
             Cursor = System.Windows.Forms.Cursors.Default
 
