@@ -56,7 +56,7 @@ Partial Public Class listForm
                     PrintListLine(e, HV, J)
                     ' The jump to Draw skips the increment below, so J is advanced here and the
                     ' next page resumes at the following item.
-                    If HV > 1050 Then J = J + 1 : pageNum = pageNum + 1 : GoTo Draw
+                    If HV > 1050 AndAlso SelectedAfter(J) Then J = J + 1 : pageNum = pageNum + 1 : GoTo Draw
                 End If
                 J = J + 1
             Loop
@@ -100,6 +100,17 @@ Whoahere:
         ' On an error pageNum is cleared, which is the same state a finished list leaves.
         pageNum = 0
     End Sub
+
+    ''' <summary>
+    ''' True when any record after K (one-based) is selected in the ListView.
+    ''' </summary>
+    Private Function SelectedAfter(ByVal K As Integer) As Boolean
+        Dim I As Integer
+        For I = K + 1 To temparayENDI
+            If listall.Items.Item(I - 1).Selected = True Then Return True
+        Next
+        Return False
+    End Function
 
     ''' <summary>
     ''' T is ByRef and is the caller's HV. Each printed item moves it down by 28 (12 + 14 + 2). An
