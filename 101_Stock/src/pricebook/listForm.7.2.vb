@@ -329,7 +329,7 @@ local2:
         V = cy & Format((negtot), "0.00") : PrintText(e, V, 590, y, False)
         V = cy & Format((postot), "0.00") : PrintText(e, V, 515, y, False)
         V = cy & Format(((postot) - (negtot)), "0.00") : PrintText(e, V, 660, y, False)
-        V = cy & Format((Gtot), "0.00") : PrintText(e, V, 750, y, False)
+        V = cy & Format((Gtot), "0.00") : PrintText(e, V, 725, y, False)
 
 
         PDrawWidth = 0.25
