@@ -311,6 +311,7 @@ L1:
                 ' The last part never forces a break, so the closing totals always follow it on
                 ' the same page, even past 1050.
                 If rowY > 1050 And priceModule.J < priceModule.temparayENDI Then
+                    priceModule.J = priceModule.J + 1
                     priceModule.pageNum = priceModule.pageNum + 1
                     GoTo L0
                 End If
