@@ -301,8 +301,9 @@ nxt1:           Next I
             keysfind = keysfind & CStr(e.KeyChar)
             ' Ipos keeps its value between key presses. If the part already found still matches
             ' the longer prefix, the search does not start over.
-            If Mid$(UCase$(parttemp0(Ipos).partnum0), 1, Len(keysfind)) = _
-                                                     UCase$(keysfind) Then Exit Do
+            If Ipos >= 1 AndAlso Ipos <= temparayENDI AndAlso _
+               Mid$(UCase$(parttemp0(Ipos).partnum0), 1, Len(keysfind)) = _
+                                                     UCase$(keysfind) Then listnum = Ipos : Exit Do
             For Ipos = 1 To temparayENDI
                 If Mid$(UCase$(parttemp0(Ipos).partnum0), 1, Len(keysfind)) = _
                                                          UCase$(keysfind) Then
