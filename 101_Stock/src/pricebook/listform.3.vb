@@ -127,13 +127,14 @@ Partial Public Class listForm
 						If linkCk.Checked Then If Trim(parttemp0(I).LinkPartNum0) = "" And Mid(Trim(parttemp0(I).partname0), 1, 1) <> "%" Then GoTo 70
 						If BuildCk.Checked Then If Val(parttemp0(I).Build0) <> 1 Then GoTo 70
 						findin = "-"
+						If linkCk.Checked Then findin = findin & Trim(parttemp0(I).LinkPartNum0)
 						If partnumCk.Checked Then findin = findin & Trim(parttemp0(I).partnum0)
 						If descripCk.Checked Then findin = findin & Trim(parttemp0(I).partname0)
 						If catalogCk.Checked Then findin = findin & Trim(parttemp0(I).catalogNum0)
 						If groupCk.Checked Then findin = findin & Trim(parttemp0(I).groupNam0)
-						If noteCk.Checked Then findin = findin & Trim(parttemp0(I).partnote0)
 						If binCk.Checked Then findin = findin & Trim(parttemp0(I).bin0)
-						If linkCk.Checked Then findin = findin & Trim(parttemp0(I).LinkPartNum0)
+						If noteCk.Checked Then findin = findin & Trim(parttemp0(I).partnote0)
+						findin = findin & " "
 						If InStr(UCase$(findin), finddata) > 0 Then
 							temparayENDI = temparayENDI + 1
 							parttemp0(temparayENDI) = parttemp0(I)
