@@ -187,7 +187,7 @@ Partial Public Class partInputForm
                 If partnew = 0 And partrec0.recordNum0 = part0(I).recordNum0 Then
                 Else
                     LinkrecnumBox.Text = part0(I).recordNum0
-                    linknameLabel.Text = Trim(part0(Val(partrec0.LinkPartrecnum0)).partname0)
+                    linknameLabel.Text = Trim(part0(I).partname0)
                     addvaluebox.Text = "N"
 
                     ' A linked part's reorder, stock and norm values are zeroed.
