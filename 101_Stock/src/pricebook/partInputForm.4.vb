@@ -203,7 +203,7 @@ Partial Public Class partInputForm
             If UCase(Trim(pgroup0(J).groupname0)) = q Then Exit Do
             J = J + 1
         Loop While J <= 100
-        If J = 100 Then Beep() : MsgBox("Select a place in the list to change First.") : Exit Sub
+        If J > 100 Then Beep() : MsgBox("Select a place in the list to change First.") : Exit Sub
         ' The text XXX is never offered as the default name.
         If UCase(Trim(groupComboBox.Text)) <> "XXX" Then Rub = Trim(groupComboBox.Text)
         Rub = BCaseF(InputBox(" Type in Group Name in 20 characters ", "Change Group Name", Rub), 0, 0)
