@@ -22,6 +22,7 @@ Partial Public Class partInputForm
             If CHECKPart0.partnum0 & CHECKPart0.cost0 & CHECKPart0.buy0 & CHECKPart0.Retail0 & CHECKPart0.Stock0 & CHECKPart0.OnOrder0 <> partrec0.partnum0 & partrec0.cost0 & partrec0.buy0 & partrec0.Retail0 & partrec0.Stock0 & partrec0.OnOrder0 Then
                 MsgBox("Part has been changed by someone else selling or changing the item" & vbCr & "Please Redo the changes you have made!", 16)
                 exitbut_Click(0, e)
+                nopartnum = 1
                 Exit Sub
             End If
         End If
@@ -200,6 +201,7 @@ Partial Public Class partInputForm
                 ' saved.
                 If partarayENDI = 0 Then
                     MsgBox("There was an error saving reccord file full or bad file")
+                    nopartnum = 1
                     Exit Sub
                 End If
                 partrec0.recordNum0 = Format(partrecnum, "####0")
