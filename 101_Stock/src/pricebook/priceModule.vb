@@ -1039,7 +1039,7 @@ Module priceModule
         End If
         If Val(Right(Format(Price, "0.00"), 1)) > 5 Then
             tem1 = "0.0"
-            tem2 = 0.05D
+            tem2 = -0.05D
         End If
         Price = CDec(Val(Format(Price, tem1))) + tem2
         Return Format(Price, "0.00").PadRight(10)
@@ -1155,6 +1155,7 @@ Module priceModule
         myrect.Height = myrect.Height - 1
         myrect.Width = myrect.Width - 1
         e.Graphics.DrawRectangle(linecolor, myrect)
+        linecolor.Dispose()
     End Sub
     ''' <summary>
     ''' Repeats keystr into the list like a held key, until something sets keyrept back to 0 while
@@ -1175,7 +1176,7 @@ Module priceModule
         While start.Elapsed.Milliseconds < 500
             Application.DoEvents()
             If keyrept = 0 Then
-                Exit Sub
+                Exit While
             End If
         End While
         start.Reset()
