@@ -328,6 +328,7 @@ Partial Public Class priceform
                     Application.DoEvents()
                 End If
                 If Trim(parttemp0(J).partnum0) = "" Then Continue For
+                If copyarayENDI < 1 Then copypart(0) : Continue For
                 ' Both arrays must be in ascending part-number order: the scan starts at H and
                 ' stops as soon as a target part number is greater, so an unsorted target would
                 ' get duplicates.
