@@ -197,6 +197,12 @@ Partial Public Class priceform
                     ' Both lists are sorted on the same key, so the search resumes at H, the last
                     ' match, instead of rescanning from 1. A part the target lacks sends H back to
                     ' firstLoop, the last matched position, so later source parts are still found.
+                    If copyarayENDI < 1 Then
+                        presetsales = 6
+                        presetcopy = 6
+                        If mergeckBox2.CheckState = CheckState.Checked Then copypart(0)
+                        Continue For
+                    End If
                     For P = H To copyarayENDI
 
                         If (UCase(Trim(partcopy0(P).catalogNum0)) = UCase(Trim(parttemp0(J).catalogNum0))) Then
@@ -243,6 +249,12 @@ Partial Public Class priceform
                     End If
 
 
+                    If copyarayENDI < 1 Then
+                        presetsales = 6
+                        presetcopy = 6
+                        If mergeckBox2.CheckState = CheckState.Checked Then copypart(0)
+                        Continue For
+                    End If
                     For P = H To copyarayENDI
 
                         If (UCase(Trim(partcopy0(P).partnum0)) = UCase(Trim(parttemp0(J).partnum0))) Then
