@@ -85,7 +85,7 @@ Partial Public Class priceform
         ExportData0.Height0 = Mid(parttemp0(j).Height0.PadRight(4), 1, 4) & Chr(delimit)
         ExportData0.Width0 = Mid(parttemp0(j).Width0.PadRight(4), 1, 4) & Chr(delimit)
         ExportData0.depth0 = Mid(parttemp0(j).Thick0.PadRight(4), 1, 4) & Chr(delimit)
-        ExportData0.picture0 = Mid(parttemp0(j).partpict0.PadRight(35), 1, 35) & Chr(delimit)
+        ExportData0.picture0 = Replace(Mid(parttemp0(j).partpict0.PadRight(35), 1, 35), ",", ".") & Chr(delimit)
         ExportData0.note0 = Mid(parttemp0(j).partnote0.PadRight(50), 1, 50)
         ' The last field ends the record with CR-LF instead of the delimiter.
         ExportData0.note0 = Replace(ExportData0.note0, ",", ".") & vbCrLf
@@ -294,7 +294,7 @@ nextrec:
         ' prompt.
         If mark0 <> 0 Then
             If MsgBox("Roll back only with set markup of " & Trim(fromMBox.Text) _
-                                       & " has been set." & "  This will be matched to the Retail markup only", MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.Critical) = MsgBoxResult.Cancel Then
+                                       & " has been set." & "  This will be matched to the Retail markup only", MsgBoxStyle.Question + MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then
                 Cursor = Cursors.Default
                 Exit Sub
             End If
