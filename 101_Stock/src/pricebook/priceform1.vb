@@ -138,7 +138,7 @@ Partial Public Class priceform
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Timer1.Enabled = False
-        If fileListBx1.Items.Count > 0 Then
+        If fileListBx1.Items.Count > 0 And Len(Trim(fileListBx1.Text)) >= 4 Then
             Dim fileRub As String = Trim(fileListBx1.Text)
             ' Drops the last 4 characters, the extension. For example, "SHOP.Pbr" becomes "SHOP".
             fileRub = BCaseF(Mid(fileRub, 1, Len(fileRub) - 4), 0, 0)
