@@ -584,9 +584,9 @@ errorok:
             On Error Resume Next    'old one year change quts after new sale year reset
         End If
         Dim Salesfile1 As New System.IO.FileStream(NetPath & Salesfile & taxyeartext & ".pbs", FileMode.Open, FileAccess.Read, FileShare.ReadWrite, saleLn)
-        On Error GoTo errorok
         Dim salefilepoint As Integer
         Dim readsale As New IO.StreamReader(Salesfile1)              'read the sale file
+        On Error GoTo errorok
         Dim saletoberead(saleLn) As Char
         Dim s As String
         endi = Val(parFile.Length / ln)
@@ -707,7 +707,9 @@ errorok:
         readpart1 = Nothing     'close the streader
         readsale = Nothing     'close the streader
         parFile.Close()         'and file stream
-        Salesfile1.Close()
+        If Salesfile1 IsNot Nothing Then
+            Salesfile1.Close()
+        End If
         Exit Sub
 errorok:
         If Err.Number = 70 Or Err.Number = 75 Then     'if file is locked the pause for 1 sec and try again
@@ -757,10 +759,10 @@ errorok:
         Dim readsale As New IO.StreamReader(Salesfile1)              'read the sale file
         Dim saletoberead(saleLn) As Char
 
-        If endi > Val(Salesfile1.Length / ln) Then
+        If endi > Val(Salesfile1.Length / saleLn) Then
             MsgBox(taxyeartext & " Sales file length not the same as parts file or missing")
         End If
-        P = Salesfile1.Length / ln
+        P = Salesfile1.Length / saleLn
         If typ = 2 Then
             ' ReDim clears salearay0; slot 0 then gets its 13 periods to take the running totals.
             ReDim salearay0(endi + 2)
@@ -1337,28 +1339,28 @@ ErrorOk:
                             If Val(partrec0.TaxBeforMarkup0) = 0 Then
                                 wholesale1 = ((Val(partrec0.wholeSale0) - tax1) * (ToNo / 100))
                             Else
-                                wholesale1 = Val(partrec0.cost0) * (Val(partrec0.tax0) / 100)
+                                wholesale1 = Val(partrec0.cost0) * (ToNo / 100)
                             End If
                             partrec0.wholeSale0 = Format(Val(partrec0.wholeSale0) - tax1 + wholesale1, rub)
                             tax1 = GetTaxF(Val(partrec0.cost0), Val(partrec0.Bulk0), Val(partrec0.tax0), Val(partrec0.TaxBeforMarkup0))
                             If Val(partrec0.TaxBeforMarkup0) = 0 Then
                                 bulk1 = ((Val(partrec0.Bulk0) - tax1) * (ToNo / 100))
                             Else
-                                bulk1 = Val(partrec0.cost0) * (Val(partrec0.tax0) / 100)
+                                bulk1 = Val(partrec0.cost0) * (ToNo / 100)
                             End If
                             partrec0.Bulk0 = Format(Val(partrec0.Bulk0) - tax1 + bulk1, rub)
                             tax1 = GetTaxF(Val(partrec0.cost0), Val(partrec0.Trade0), Val(partrec0.tax0), Val(partrec0.TaxBeforMarkup0))
                             If Val(partrec0.TaxBeforMarkup0) = 0 Then
                                 trade1 = ((Val(partrec0.Trade0) - tax1) * (ToNo / 100))
                             Else
-                                trade1 = Val(partrec0.cost0) * (Val(partrec0.tax0) / 100)
+                                trade1 = Val(partrec0.cost0) * (ToNo / 100)
                             End If
                             partrec0.Trade0 = Format(Val(partrec0.Trade0) - tax1 + trade1, rub)
                             tax1 = GetTaxF(Val(partrec0.cost0), Val(partrec0.Retail0), Val(partrec0.tax0), Val(partrec0.TaxBeforMarkup0))
                             If Val(partrec0.TaxBeforMarkup0) = 0 Then
                                 retail1 = ((Val(partrec0.Retail0) - tax1) * (ToNo / 100))
                             Else
-                                retail1 = Val(partrec0.cost0) * (Val(partrec0.tax0) / 100)
+                                retail1 = Val(partrec0.cost0) * (ToNo / 100)
                             End If
                             partrec0.Retail0 = Format(Val(partrec0.Retail0) - tax1 + retail1, rub)
                         End If
@@ -1875,6 +1877,18 @@ errorok:
                 End If
             End If
         Next
+        ' A last row with no line break after it is still pending here.
+        If ffplace > 0 And Trim(UCase(Mid(Trim(fielddata(H1)).PadRight(15), 1, 15))) <> "" Then
+            Importform.MakeImportrec(rcnum)
+            FilePut(3, partrec0, rcnum)
+            Dim lastendi As Integer = 0
+            saveone(FILENAME & taxyear & ".Pbs", lastendi, rcnum, 8, saleLn)
+            lastendi = 0
+            saveone(FILENAME & Trim(Str(Val(taxyear) - 1)) & ".Pbs", lastendi, rcnum, 8, saleLn)
+            lastendi = 0
+            saveone(FILENAME & Trim(Str(Val(taxyear) - 2)) & ".Pbs", lastendi, rcnum, 8, saleLn)
+            rcnum += 1
+        End If
         readF1 = Nothing     'close the streader
         FileClose(3)
         endi = rcnum
