@@ -4,7 +4,7 @@ Imports Newtonsoft.Json
 
 ''' <summary>
 ''' Wraps the four transaction endpoints of the terminal service. Each operation saves its request
-''' to its own file in the application folder, so a query never overwrites the copy saved by the
+''' to its own file in the application folder (the create request only in debug builds), so a query never overwrites the copy saved by the
 ''' last create, cancel or reversal.
 ''' </summary>
 Public Class DinelcoCajaPosClient
@@ -79,7 +79,9 @@ Public Class DinelcoCajaPosClient
         ' 💾 Guardar JSON que se envía (para depuración)
         Dim rutaBase As String = AppDomain.CurrentDomain.BaseDirectory
         Dim rutaArchivo As String = IO.Path.Combine(rutaBase, "ultimo_envio_pos.json")
+#If DEBUG Then
         IO.File.WriteAllText(rutaArchivo, json)
+#End If
 
         Dim content As New StringContent(json, Encoding.UTF8, "application/json")
 
