@@ -46,9 +46,16 @@ Public Class EnviarVentaAUX
 
         Dim responseJson = Await response.Content.ReadAsStringAsync()
         ' A failing status is read as PosErrorResponse, and its message becomes the text of the
-        ' exception.
+        ' exception. A body that cannot be read gives the status code and reason instead.
         If Not response.IsSuccessStatusCode Then
-            Dim errorResponse = JsonConvert.DeserializeObject(Of PosErrorResponse)(responseJson)
+            Dim errorResponse As PosErrorResponse = Nothing
+            Try
+                errorResponse = JsonConvert.DeserializeObject(Of PosErrorResponse)(responseJson)
+            Catch ex As JsonException
+            End Try
+            If errorResponse Is Nothing Then
+                Throw New Exception("POS: " & CInt(response.StatusCode).ToString() & " " & response.ReasonPhrase)
+            End If
             Throw New Exception("POS: " & errorResponse.message)
         End If
         Dim responseObject = JsonConvert.DeserializeObject(Of VentaUXResponse)(responseJson)
@@ -75,7 +82,14 @@ Public Class EnviarVentaAUX
 
         Dim responseJson = Await response.Content.ReadAsStringAsync()
         If Not response.IsSuccessStatusCode Then
-            Dim errorResponse = JsonConvert.DeserializeObject(Of PosErrorResponse)(responseJson)
+            Dim errorResponse As PosErrorResponse = Nothing
+            Try
+                errorResponse = JsonConvert.DeserializeObject(Of PosErrorResponse)(responseJson)
+            Catch ex As JsonException
+            End Try
+            If errorResponse Is Nothing Then
+                Throw New Exception("POS: " & CInt(response.StatusCode).ToString() & " " & response.ReasonPhrase)
+            End If
             Throw New Exception("POS: " & errorResponse.message)
         End If
         Dim confirmacionObject = JsonConvert.DeserializeObject(Of ConfirmacionResponse)(responseJson)
