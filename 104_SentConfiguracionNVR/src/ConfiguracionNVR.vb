@@ -170,8 +170,8 @@ Public Class ConfiguracionNVR
 
     Public Function DsRecorrerCodigo(ByVal codigo As Long) As DataTable
         ' The same DataTable instance is cleared and refilled on every call, so a table returned
-        ' by an earlier call changes as well. A failing query is swallowed and returns an empty
-        ' table.
+        ' by an earlier call changes as well. A failing query passes its exception to the
+        ' caller.
         dtCodigo.Rows.Clear()
         ser.Abrir(sqlc)
         sql = ""
@@ -185,7 +185,7 @@ Public Class ConfiguracionNVR
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCodigo)
         Catch ex As Exception
-
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -212,7 +212,7 @@ Public Class ConfiguracionNVR
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
-
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
