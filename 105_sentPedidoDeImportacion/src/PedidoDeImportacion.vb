@@ -394,16 +394,18 @@ Public Class PedidoDeImportacion
         cnn = ser.Abrir
         sql = ""
 
-        ' The reader needs its connection open, so nothing is closed here; closing the reader and
-        ' the connection falls to the caller. After an error the function returns Nothing.
+        ' The reader needs its connection open, so nothing is closed here; closing the reader falls
+        ' to the caller and also closes the connection. After an error the connection is closed and
+        ' the function returns Nothing.
         sql = "SELECT OD.CODPEDIDOIMPORTACION, OD.CODPRODUCTO, OD.CANTIDAD, OD.COSTO, OD.PORCENTAJEIVA, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, ISNULL(RTRIM(P.DESPRODUCTO),'') AS DESPRODUCTO, P.CODMONEDA, P.ULTIMOCOSTO FROM PEDIDOIMPORTACIONDETALLE OD, PRODUCTOS P WHERE OD.CODPRODUCTO = P.CODPRODUCTO AND OD.CODPEDIDOIMPORTACION = " & codigo_orden & " order by OD.LINEANUMERO "
 
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             drDetalle = dr
 
         Catch ex As Exception
+            ser.Cerrar(cnn)
             MsgBox(ex.ToString)
         Finally
         End Try
@@ -435,12 +437,15 @@ Public Class PedidoDeImportacion
                   "WHERE " & _
                       "P.CODPRODUCTO = " & codigo_de_producto & " AND " & _
                       "P.CODEMPRESA = " & codigo_empresa & ""
-        ' Unlike the other readers this call has no Try, so any database error goes straight to
+        ' Unlike the other readers this call has no Catch, so any database error goes straight to
         ' the caller.
-        da = New SqlClient.SqlDataAdapter(sql, cnn)
-        ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da = New SqlClient.SqlDataAdapter(sql, cnn)
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
