@@ -48,9 +48,9 @@ Public Class ComprobantesConfig
 
         Try
             sql = ""
-            ' Clears the table for all companies before reinserting. An empty dtDetalle therefore
+            ' Clears the company's rows before reinserting. An empty dtDetalle therefore
             ' commits an empty setup.
-            sql = "DELETE FROM CONFIGURARCTAPROCESO "
+            sql = "DELETE FROM CONFIGURARCTAPROCESO WHERE CODEMPRESA = " & CodEmpresa & " "
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
@@ -110,9 +110,9 @@ Public Class ComprobantesConfig
 
         Try
             sql = ""
-            ' Replaces the whole production setup for all companies. An empty dtDetalle leaves the
-            ' table empty.
-            sql = "DELETE FROM CONFIGURARCOMPPRODUCCION "
+            ' Replaces the whole production setup of the company. An empty dtDetalle leaves the
+            ' company without rows.
+            sql = "DELETE FROM CONFIGURARCOMPPRODUCCION WHERE CODEMPRESA = " & CodEmpresa & " "
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
@@ -341,7 +341,7 @@ Public Class ComprobantesConfig
     ''''''''''''''''''''''''''''''''''''CARGAR'''''''''''''''''''''''''''''''
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     Public Function DsRecorrerCodigo(ByVal codigo As Long) As DataTable
-        ' On any error the exception is swallowed, and the cleared table comes back empty.
+        ' On any error the exception is shown, and the cleared table comes back empty.
         dtCodigo.Rows.Clear()
         ser.Abrir(sqlc)
         sql = ""
@@ -357,6 +357,7 @@ Public Class ComprobantesConfig
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCodigo)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -562,10 +563,10 @@ Public Class ComprobantesConfig
 
         Try
             sql = ""
-            ' Deletes every row of every company, with no filter. The rows of dtDetalle then
-            ' become the whole card setup. With an empty dtDetalle the commit still runs and
-            ' leaves the table empty.
-            sql = " DELETE FROM PROCESOTARJETASCONFIG "
+            ' Deletes every row of the company. The rows of dtDetalle then
+            ' become the company's whole card setup. With an empty dtDetalle the commit still runs and
+            ' leaves the company without rows.
+            sql = " DELETE FROM PROCESOTARJETASCONFIG WHERE CODEMPRESA = " & CodEmpresa & " "
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
