@@ -105,7 +105,7 @@ Public Class DetPc
                     Return False
                 End If
             Catch ex_io As Exception
-
+                Throw
             Finally
                 ' This runs on both Return paths, so the reader and the connection close before
                 ' the value reaches the caller.
@@ -113,7 +113,7 @@ Public Class DetPc
                 ser.Cerrar(cnn)
             End Try
         Finally
-
+            If cnn IsNot Nothing AndAlso cnn.State <> ConnectionState.Closed Then ser.Cerrar(cnn)
         End Try
     End Function
 #End Region
@@ -212,9 +212,12 @@ Public Class DetPc
         Me.da = New SqlClient.SqlDataAdapter(sql, cnn)
         Me.da.SelectCommand.Parameters.AddWithValue("@ip", If(Codigo_Ip, ""))
         Me.ds = New DataSet()
-        da.Fill(ds)
-        ' Fill leaves an already open connection open, so it is closed explicitly here.
-        Me.ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ' Fill leaves an already open connection open, so it is closed explicitly here.
+            Me.ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 #End Region
@@ -237,7 +240,7 @@ Public Class DetPc
         Try
             Me.cmd = New SqlClient.SqlCommand(sql, cnn)
             Me.cmd.Parameters.AddWithValue("@ip", If(Codigo_Ip, ""))
-            Me.dr = cmd.ExecuteReader()
+            Me.dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
 
@@ -352,13 +355,13 @@ Public Class DetPc
                     Return False
                 End If
             Catch ex_io As Exception
-
+                Throw
             Finally
                 Me.dr.Close()
                 ser.Cerrar(cnn)
             End Try
         Finally
-
+            If cnn IsNot Nothing AndAlso cnn.State <> ConnectionState.Closed Then ser.Cerrar(cnn)
         End Try
     End Function
 #End Region
@@ -388,7 +391,7 @@ Public Class DetPc
                     Return False
                 End If
             Catch ex_io As Exception
-
+                Throw
             Finally
                 Me.dr.Close()
                 ser.Cerrar(cnn)
@@ -483,7 +486,7 @@ Public Class DetPc
                     Return False
                 End If
             Catch ex_io As Exception
-
+                Throw
             Finally
                 Me.dr.Close()
                 ser.Cerrar(cnn)
