@@ -151,7 +151,7 @@ Public Class UnidadMedidaIxmelix
     Public Function DsRecorrerCodigo(ByVal codigo As Long) As DataTable
         ' The same DataTable instance is cleared and refilled on every call, so a table
         ' returned earlier is emptied by the next call. If the query fails, the error is
-        ' dropped and an empty table is returned.
+        ' passed on to the caller.
         dtCodigo.Rows.Clear()
         ser.Abrir(sqlc)
         sql = ""
@@ -165,6 +165,7 @@ Public Class UnidadMedidaIxmelix
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCodigo)
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -188,6 +189,7 @@ Public Class UnidadMedidaIxmelix
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
