@@ -31,7 +31,8 @@ Partial Public Class EntregaMercaderia
         Catch
 
         Finally
-
+            If dr IsNot Nothing Then dr.Close()
+            ser.Cerrar(cnn)
         End Try
 
         Return cantidadtotal
@@ -182,6 +183,11 @@ Partial Public Class EntregaMercaderia
                         ' A failing row returns False before the commit, so none of the rows from
                         ' this call are committed.
                         MsgBox(ex.ToString)
+                        Try
+                            sentTrans.Rollback()
+                        Catch
+                        End Try
+                        ser.Cerrar(cnn)
                         Return False
                     End Try
                 End If
@@ -197,6 +203,7 @@ Partial Public Class EntregaMercaderia
             Return False
         End If
         sentTrans.Commit()
+        ser.Cerrar(cnn)
         Return True
     End Function
     'FUNCION DE INSERTAR, MODIFICADA
@@ -290,6 +297,11 @@ Partial Public Class EntregaMercaderia
                         End If
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        Try
+                            sentTrans.Rollback()
+                        Catch
+                        End Try
+                        ser.Cerrar(cnn)
                         Return False
                     End Try
                 End If
@@ -305,6 +317,7 @@ Partial Public Class EntregaMercaderia
         End If
 
         sentTrans.Commit()
+        ser.Cerrar(cnn)
         Return True
     End Function
     Public Function Anular(ByVal cod_venta As Long, ByVal eliminarorden As Long, ByVal codigo_sucursal As Long, ByVal codigo_sucursal_destino As Long, ByVal detalles As DataTable, ByVal codcomprobante As Long, ByVal codempresa As Long, ByVal numero As String, ByVal codmoneda As Long, ByVal fecha As String, ByVal importes As String, ByVal cant_total As String, ByVal codusuario As Long, ByVal CDC As String) As Boolean
@@ -322,7 +335,7 @@ Partial Public Class EntregaMercaderia
         command.Transaction = sentTransaccion
         Try
             sql = ""
-            ' All rows of the note, matched by branch, company, number and the date part of
+            ' All rows of the note, matched by branch, company, sale, number and the date part of
             ' FECHAENTREGA, are copied to the archive under one new CODENTREGA (MAX+1 of the
             ' archive). FECGRA is set to the server's current time and CDC to the given value.
             sql = "DECLARE @CODENTREGAANULADOS NUMERIC(9) " & _
@@ -332,7 +345,7 @@ Partial Public Class EntregaMercaderia
             " select" & _
             " @CODENTREGAANULADOS, CODVENTA, CODPRODUCTO, CODSUCURSAL, FECHAENTREGA,CANTIDAD, OBSERVACION, CODUSUARIO, CODEMPRESA, " & _
             " getdate(),NUMREMISION, FECHATERMINO, CODVEHICULO, CODCHOFER, CODCOMPROBANTE,CODTRANSFERENCIA, CODORDENTRANSFER,NROFACTFLETE, KMSRECORRIDOS, PRECIOFLETE,IVAFLETE,NROTIMBRADO, @CDC as CDC " & _
-            " from VENTASENTREGA where CODSUCURSAL = " & codigo_sucursal & " AND CODEMPRESA =  " & codempresa & " AND NUMREMISION = @NUMREMISION AND " & _
+            " from VENTASENTREGA where CODSUCURSAL = " & codigo_sucursal & " AND CODEMPRESA =  " & codempresa & " AND CODVENTA = " & cod_venta & " AND NUMREMISION = @NUMREMISION AND " & _
          " CAST(FECHAENTREGA AS DATE) =  @FECHA   SELECT @CODENTREGAANULADOS AS CODIGO "
 
             command.CommandText = sql
@@ -443,7 +456,7 @@ Partial Public Class EntregaMercaderia
          " SUM( VD.CANTIDADVENTA) as cantidadventa,v.CODVENTA, v.NUMVENTA,v.NROTIMBRADO,VE.CANTIDAD AS CANTIDADENTREGADA, " & _
          " ((SUM(((VD.PRECIOVENTABRUTO * V.COTIZACION1) * VE.CANTIDAD))   - SUM(((VD.PRECIOVENTABRUTO * V.COTIZACION1) * VE.CANTIDAD)*[DESC]/100))) AS PRECIOMONEDAPRINCIPAL" & _
          " FROM VENTASENTREGA VE,VENTAS V, VENTASDETALLE VD, IVA I " & _
-         " WHERE(V.CODVENTA = VD.CODVENTA And I.PORCENTAJEIVA = VD.IVA And I.CODEMPRESA = V.CODEMPRESA) " & _
+         " WHERE(V.CODVENTA = VD.CODVENTA And VD.CODPRODUCTO = VE.CODPRODUCTO And I.PORCENTAJEIVA = VD.IVA And I.CODEMPRESA = V.CODEMPRESA) " & _
          " AND V.CODEMPRESA = 1   AND (V.ESTADO = 0 OR V.ESTADO = 9)  AND VE.CODVENTA = V.CODVENTA  " & _
          " and ve.NUMREMISION  = '" & codigo & "' " & _
         " and ve.CODSUCURSAL = " & cod_sucursal & " and cast(fechaentrega as date) = @FECHA " & _
