@@ -124,8 +124,8 @@ Partial Public Class EntregaMercaderia
                 dr.Read()
                 numero_conta = dr.Item("ULTIMO")
                 conf = True
-                dr.Close()
             End If
+            dr.Close()
         Catch ex As SqlException
             If trans.Connection IsNot Nothing Then
                 MsgBox(ex.ToString)
@@ -179,17 +179,19 @@ Partial Public Class EntregaMercaderia
                     Else
                         cmd.Parameters.AddWithValue("@CANTIDAD", cantidad_a_entregar)
                     End If
-                    ' The test is on the table's first row, not on the first row that passed the
-                    ' quantity check.
-                    If c = 0 Then
+                    ' The test is on the first row that passed the quantity check: it adds
+                    ' @NUMORDEN, and later rows reuse the number its batch settles on.
+                    If Not cmd.Parameters.Contains("@NUMORDEN") Then
+                        cmd.Parameters.Add("@NUMORDEN", SqlDbType.Decimal).Direction = ParameterDirection.InputOutput
+                        cmd.Parameters("@NUMORDEN").Value = DBNull.Value
                         sql = ""
-                        ' For the first table row, the batch walks forward from the DETPC counter
-                        ' until it finds a NUMREMISION with no VENTASENTREGA row for CODSUCURSAL 7
+                        ' For the first qualifying row, the batch walks forward from the DETPC counter
+                        ' until it finds a NUMREMISION with no VENTASENTREGA row for this branch
                         ' and an empty NROTIMBRADO, then stores that number. For example, if the
                         ' counter gives 41 and 41 and 42 are taken, the row gets 43. DETPC is then
                         ' set to @NUMREMISION, the number read before the batch, not to the one
                         ' the loop settled on.
-                        sql = "declare  @EXISTE numeric(18),@NUMORDEN numeric(18), @CODENTREGA numeric(9),@CONDICION integer,@NUMEROCOMPROBANTE varchar(20), @NUMEROCOMPROBANTE1 varchar(20), @TIMBRADO char(3) " & vbCrLf & _
+                        sql = "declare  @EXISTE numeric(18), @CODENTREGA numeric(9),@CONDICION integer,@NUMEROCOMPROBANTE varchar(20), @NUMEROCOMPROBANTE1 varchar(20), @TIMBRADO char(3) " & vbCrLf & _
                         "set @CODENTREGA = (select isnull(max(codEntrega), 0) +1 from VENTASENTREGA) " & vbCrLf & _
                         "set @CONDICION = 10 " & vbCrLf & _
                         "set @TIMBRADO = '' " & vbCrLf & _
@@ -202,7 +204,7 @@ Partial Public Class EntregaMercaderia
                         "      set @NUMEROCOMPROBANTE1 = rtrim(@NUMORDEN)  " & vbCrLf & _
                         vbTab & vbTab & "select @EXISTE= isnull(max(CODENTREGA),0) from VENTASENTREGA  " & vbCrLf & _
                         "       where NUMREMISION = @NUMEROCOMPROBANTE1 " & vbCrLf & _
-                        "       and CODSUCURSAL = 7 " & vbCrLf & _
+                        "       and CODSUCURSAL = " & codSucursal & " " & vbCrLf & _
                         "       AND NROTIMBRADO= @TIMBRADO " & vbCrLf & _
                         vbTab & vbTab & "if @EXISTE = 0  " & vbCrLf & _
                         vbTab & vbTab & vbTab & "begin " & vbCrLf & _
@@ -226,7 +228,8 @@ Partial Public Class EntregaMercaderia
                         " @KMSRECORRIDOS, @PRECIOFLETE ,@IVAFLETE) " & vbCrLf & _
                         "update DETPC set ULTIMO = @NUMREMISION " & vbCrLf & _
                         "where IP = @IP and CODEMPRESA = " & codEmpresa & " " & vbCrLf & _
-                        "and CODSUCURSAL = " & codSucursal & " and CODCOMPROBANTE = " & CodComprobante & " "
+                        "and CODSUCURSAL = " & codSucursal & " and CODCOMPROBANTE = " & CodComprobante & " " & vbCrLf & _
+                        "select @CODENTREGA as CODIGO1 "
                     Else
                         ' Each later row takes max(codEntrega) + 1 at insert time, so every
                         ' inserted row gets its own CODENTREGA, one above the row inserted just
@@ -245,10 +248,11 @@ Partial Public Class EntregaMercaderia
                         "select @CODENTREGA1 as CODIGO1 "
                     End If
                     'Fin Insert en BD
+                    cmd.CommandText = sql
+                    dr.Close()
+                    dr = cmd.ExecuteReader()
                 End If
                 'fin if pregunta cantidades maximas para entregar
-                cmd.CommandText = sql
-                cmd.ExecuteNonQuery()
             Next
             '**********************************************************
             'Obtenemos el codigo de la entrega
@@ -262,6 +266,11 @@ Partial Public Class EntregaMercaderia
                 End If
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                dr.Close()
+                If trans.Connection IsNot Nothing Then
+                    trans.Rollback()
+                End If
+                ser.Cerrar(cnn)
                 Return 0
             End Try
         End If
@@ -272,6 +281,7 @@ Partial Public Class EntregaMercaderia
             Return 0
         Else
             trans.Commit()
+            ser.Cerrar(cnn)
             Return codigoEntrega
         End If
     End Function
@@ -452,6 +462,11 @@ Partial Public Class EntregaMercaderia
                         End If
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        dr.Close()
+                        If trans.Connection IsNot Nothing Then
+                            trans.Rollback()
+                        End If
+                        ser.Cerrar(cnn)
                         Return 0
                     End Try
                 End If
