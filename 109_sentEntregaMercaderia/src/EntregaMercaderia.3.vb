@@ -119,7 +119,7 @@ Partial Public Class EntregaMercaderia
                         cmd.Parameters.AddWithValue("@IP", If(codigo_ip, ""))
                         cmd.Parameters.AddWithValue("@FECHAENTREGA", " " & fechaEntrega)
                         cmd.Parameters.AddWithValue("@FECGRA", strFecha & " ")
-                        cmd.Parameters.AddWithValue("@NUMREMISION", If(num_remision_viene, ""))
+                        cmd.Parameters.AddWithValue("@NUMREMISION", If(CodComprobante = 0, CObj(DBNull.Value), CObj(If(num_remision_viene, ""))))
                         cmd.Parameters.AddWithValue("@FECHATERMINO", If(FechaTermino, ""))
                         cmd.Parameters.AddWithValue("@OBSERVACION", If(direccion, ""))
                         If codigo_ordentransfer Is Nothing OrElse String.Equals(codigo_ordentransfer, "null", StringComparison.OrdinalIgnoreCase) Then
@@ -144,6 +144,9 @@ Partial Public Class EntregaMercaderia
                         ' The error is shown and False is returned without committing, so none of
                         ' the rows inserted so far are kept.
                         MsgBox(ex.ToString)
+                        If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
+                        If trans.Connection IsNot Nothing Then trans.Rollback()
+                        ser.Cerrar(cnn)
                         Return False
                     End Try
                 End If
@@ -157,6 +160,7 @@ Partial Public Class EntregaMercaderia
             Return False
         Else
             trans.Commit()
+            ser.Cerrar(cnn)
             Return True
 
         End If
@@ -308,6 +312,9 @@ Partial Public Class EntregaMercaderia
                         ' On any failure nothing is committed, including rows already inserted in
                         ' this call.
                         MsgBox(ex.ToString)
+                        If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
+                        If trans.Connection IsNot Nothing Then trans.Rollback()
+                        ser.Cerrar(cnn)
                         Return False
                     End Try
                 End If
@@ -320,6 +327,7 @@ Partial Public Class EntregaMercaderia
             Return False
         Else
             trans.Commit()
+            ser.Cerrar(cnn)
             Return True
 
         End If
