@@ -389,7 +389,7 @@ Partial Public Class EntregaMercaderia
 
                         sql = ""
                         sql = "UPDATE VENTASENTREGA SET CANTIDAD = " & numero & " " & _
-                        "WHERE CODVENTA = " & codentregamer & " AND CODPRODUCTO = " & detalles.Rows(acum)("Codproducto") & ""
+                        "WHERE CODENTREGA = " & CodEntrega & " AND CODPRODUCTO = " & detalles.Rows(acum)("Codproducto") & ""
                         cmd.CommandText = sql
                         cmd.ExecuteNonQuery()
                     Next
