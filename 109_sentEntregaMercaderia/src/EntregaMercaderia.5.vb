@@ -143,6 +143,7 @@ Partial Public Class EntregaMercaderia
 
             End Try
         Catch ex1 As Exception
+            ser.Cerrar(cnn)
 
         Finally
 
@@ -226,7 +227,7 @@ SELECT VD.CODVENTA, VD.CODPRODUCTO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA,
        	    where ORP.CODVENTA = V.CODVENTA	and ORP.CODPRODUCTO = VD.CODPRODUCTO), 0) as CANTIDADAPREPARAR, 
        isnull((Select SUM(ORP.CANTIDADPREPARAR) AS CANTI  from ORDENPREPARACION ORP 
        	    where ORP.CODVENTA = V.CODVENTA	and ORP.CODPRODUCTO = VD.CODPRODUCTO ), 0) as CANTIDADAPREPARARJEFE, 
-       isnull((Select MAX(convert(varchar(10), ORP.FECHAORPREPARACION, 101)) AS FEC  from ORDENPREPARACION ORP 
+       isnull((Select convert(varchar(10), MAX(ORP.FECHAORPREPARACION), 101) AS FEC  from ORDENPREPARACION ORP 
         		where ORP.CODVENTA = V.CODVENTA and ORP.CODPRODUCTO = VD.CODPRODUCTO), 0) as FECHAPREPARADA, 
        isnull((select MAX(S.NUMSUCURSAL) from SUCURSAL S inner join ORDENPREPARACION OPR 
                on S.CODSUCURSAL = OPR.CODSUCORDENPRE where OPR.CODVENTA = V.CODVENTA 
@@ -383,9 +384,12 @@ ORDER BY VD.LINEANUMERO
                 "FROM PRODUCTOS P WHERE P.CODPRODUCTO = " & codigo_de_producto & " AND P.CODEMPRESA = " & codigo_empresa & ""
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        ' There is no Try here, so a failure during Fill propagates to the caller.
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        ' There is no Catch here, so a failure during Fill propagates to the caller.
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
 
