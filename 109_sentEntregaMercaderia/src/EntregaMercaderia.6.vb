@@ -33,7 +33,7 @@ Partial Public Class EntregaMercaderia
 
             End Try
         Catch
-
+            ser.Cerrar(cnn)
         Finally
 
         End Try
@@ -59,15 +59,15 @@ Partial Public Class EntregaMercaderia
                 Return VALOR
 
             Catch ex As Exception
+                Throw
             Finally
                 dr.Close()
-                ser.Cerrar(cnn)
 
             End Try
         Catch
-
+            Throw
         Finally
-
+            ser.Cerrar(cnn)
         End Try
     End Function
     'método que devuelve la cantidad del producto en la sucursal
@@ -85,14 +85,15 @@ Partial Public Class EntregaMercaderia
 
             cmd = New System.Data.SqlClient.SqlCommand(sql, cnn)
             cmd.Parameters.AddWithValue("@codproducto", If(codigo_de_producto, ""))
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             ' The reader is returned open and the connection is not closed here. The caller must
-            ' close the reader.
+            ' close the reader, which also closes the connection.
             Return dr
 
 
         Catch
-
+            ser.Cerrar(cnn)
+            Throw
         Finally
         End Try
 
