@@ -112,7 +112,7 @@ Partial Public Class EntregaMercaderia
                   "      set @NUMEROCOMPROBANTE1 = rtrim(@NUMORDEN)  " & vbNewLine & _
                   "		select @EXISTE= isnull(max(CODENTREGA),0) from VENTASENTREGA  " & vbNewLine & _
                   "       where NUMREMISION = @NUMEROCOMPROBANTE1 " & vbNewLine & _
-                  "       and CODSUCURSAL = 7 " & vbNewLine & _
+                  "       and CODSUCURSAL = " & codSucursal & " " & vbNewLine & _
                   "       AND NROTIMBRADO= @TIMBRADO " & vbNewLine & _
                   "		if @EXISTE = 0  " & vbNewLine & _
                   "			begin " & vbNewLine & _
@@ -249,6 +249,12 @@ Partial Public Class EntregaMercaderia
 
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
+                Try
+                    tt.Rollback()
+                Catch
+                End Try
+                ser.Cerrar(cnn)
                 Return 0
             End Try
 
@@ -261,6 +267,7 @@ Partial Public Class EntregaMercaderia
 
         Else
             tt.Commit()
+            ser.Cerrar(cnn)
             insertarpresu = dato
         End If
     End Function
@@ -301,6 +308,9 @@ Partial Public Class EntregaMercaderia
                 cmd = New SqlCommand(sql, cnn)
                 cmd.ExecuteNonQuery()
                 sql = ""
+                cmd = New SqlCommand("SELECT NROTIMBRADO FROM REMISION WHERE CODREMISION = @codremision", cnn)
+                cmd.Parameters.AddWithValue("@codremision", CodEntrega)
+                Dim timbradoRemi As Object = cmd.ExecuteScalar()
                 sql = " DELETE FROM REMISION " & _
                     " WHERE CODREMISION = " & CodEntrega & _
                 " AND CODPRESUPUESTO = @codVenta AND CODEMPRESA = " & codEmpresa & " "
@@ -312,11 +322,13 @@ Partial Public Class EntregaMercaderia
                 ' Removes the number marker saved on insert, which frees that note number for the
                 ' next save.
                 sql = "DELETE VENTASENTREGA  " & _
-                " WHERE CODVENTA =1 AND NUMREMISION = @numremi "
+                " WHERE CODVENTA =1 AND NUMREMISION = @numremi " & _
+                " AND CODSUCURSAL = " & codSucursal & " AND NROTIMBRADO = @timbrado "
 
                 cmd = New SqlCommand(sql, cnn)
                 ' A Nothing number is sent as an empty string.
                 cmd.Parameters.AddWithValue("@numremi", If(Numremi, ""))
+                cmd.Parameters.AddWithValue("@timbrado", If(timbradoRemi, DBNull.Value))
                 cmd.ExecuteNonQuery()
             Else
 
