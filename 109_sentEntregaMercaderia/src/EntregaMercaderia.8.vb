@@ -25,7 +25,7 @@ Partial Public Class EntregaMercaderia
                  "V.CODSUCURSAL, S.NUMSUCURSAL,RTRIM (S.DESSUCURSAL) AS DESSUCURSAL, CONVERT (VARCHAR (10), (V.FECHAVENTA),103) AS FECHAVENTA, " & vbCrLf & _
                  "V.CODCLIENTE ,C.NUMCLIENTE,  (RTRIM(C.NOMBRE) + ', ' +RTRIM(C.APELLIDO) ) AS CLIENTE," & vbCrLf & _
                  "isnull((Select MAX(R.CODREMISION) AS COD   from remision r, REMISIONDETALLE EM where r.CODVENTA = V.CODVENTA ), 0) as CODREMISION," & vbCrLf & _
-                 "isnull((Select MAX(CONVERT (VARCHAR (10), (R.FECHAENTREGA),103))  AS FEC  from remision r, REMISIONDETALLE EM where r.CODVENTA = V.CODVENTA ),'') as FECHAENTREGA," & vbCrLf & _
+                 "isnull((Select CONVERT (VARCHAR (10), MAX(R.FECHAENTREGA),103)  AS FEC  from remision r, REMISIONDETALLE EM where r.CODVENTA = V.CODVENTA ),'') as FECHAENTREGA," & vbCrLf & _
                  "isnull((Select MAX(R.NUMREMISION) AS COD   from remision r, REMISIONDETALLE EM where r.CODVENTA = V.CODVENTA ), '') as NUMREMISION," & vbCrLf & _
                  "VEN.CODVENDEDOR,RTRIM (VEN.NUMVENDEDOR) AS NUMVENDEDOR,ISNULL (RTRIM (VEN.DESVENDEDOR),'') AS DESVENDEDOR " & vbCrLf & _
                  "FROM VENTAS V, TIPOCOMPROBANTE T, SUCURSAL S, CLIENTES C, VENDEDOR VEN " & vbCrLf & _
@@ -89,6 +89,7 @@ Partial Public Class EntregaMercaderia
             Return dr
         Catch obEx As SqlException
             MsgBox("Error en la funcion BuscarConfiguracion" & vbCrLf & obEx.ToString)
+            ser.Cerrar(cnn)
         Finally
         End Try
     End Function
@@ -113,8 +114,8 @@ Partial Public Class EntregaMercaderia
                 "ISNULL((SELECT SUM((VD1.CANTIDAD)) FROM REMISION RE1,REMISIONDETALLE VD1  WHERE RE1.CODREMISION=VD1.CODREMISION " & vbCrLf & _
                 "and re1.CODVENTA = VE.CODVENTA AND VD1.CODPRODUCTO = VD.CODPRODUCTO),0)CANTIDADENTREGA, " & vbCrLf & _
                 "/*isnull((Select STR (SUM(EM.CANTIDAD),15,2) AS CANTI  from remision r, REMISIONDETALLE EM where r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CANTIDADENTREGA,*/" & vbCrLf & _
-                "isnull((Select MAX(R.CODREMISION) AS COD   from remision r, REMISIONDETALLE EM where r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CODENTREGA," & vbCrLf & _
-                "isnull((Select  ISNULL(MAX(R.FECHAENTREGA),'') AS FEC  from remision r, REMISIONDETALLE EM where r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO),'') as FECHAENTREGA" & vbCrLf & _
+                "isnull((Select MAX(R.CODREMISION) AS COD   from remision r, REMISIONDETALLE EM where R.CODREMISION=EM.CODREMISION AND r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CODENTREGA," & vbCrLf & _
+                "isnull((Select  ISNULL(MAX(R.FECHAENTREGA),'') AS FEC  from remision r, REMISIONDETALLE EM where R.CODREMISION=EM.CODREMISION AND r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO),'') as FECHAENTREGA" & vbCrLf & _
                 "FROM VENTAS VE,VENTASDETALLE VD,PRODUCTOS P" & vbCrLf & _
                 "WHERE VD.CODVENTA=VE.CODVENTA" & vbCrLf & _
                 "AND  VD.CODPRODUCTO=P.CODPRODUCTO and VE.CODVENTA=@codigo_venta ORDER BY VD.LINEANUMERO"
@@ -145,6 +146,7 @@ Partial Public Class EntregaMercaderia
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
         End Try
     End Function
@@ -192,6 +194,7 @@ Partial Public Class EntregaMercaderia
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
     ''' <summary>
@@ -207,9 +210,9 @@ Partial Public Class EntregaMercaderia
             sql = "SELECT VD.CODVENTA as CODVENTA, VD.CODPRODUCTO as CODPRODUCTO, str(VD.CANTIDADVENTA,15,2) as CANTIDADVENTA, " & vbCrLf & _
                 "RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, ISNULL(RTRIM(P.DESPRODUCTO),'') AS DESPRODUCTO,VD.LINEANUMERO, " & vbCrLf & _
                 "P.CODMONEDA AS CODMONEDA, P.CODIVA AS CODIVA,  Ve.ESTADO AS ESTADO, Ve.DIRENVIO as DIRENVIO, " & vbCrLf & _
-                "isnull((Select STR (SUM(EM.CANTIDAD),15,2) AS CANTI  from remision r, REMISIONDETALLE EM where r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CANTIDADENTREGA," & vbCrLf & _
-                "isnull((Select MAX(R.CODREMISION) AS COD   from remision r, REMISIONDETALLE EM where r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CODENTREGA," & vbCrLf & _
-                "isnull((Select  ISNULL(MAX(R.FECHAENTREGA),'') AS FEC  from remision r, REMISIONDETALLE EM where r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO),'') as FECHAENTREGA" & vbCrLf & _
+                "isnull((Select STR (SUM(EM.CANTIDAD),15,2) AS CANTI  from remision r, REMISIONDETALLE EM where R.CODREMISION=EM.CODREMISION AND r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CANTIDADENTREGA," & vbCrLf & _
+                "isnull((Select MAX(R.CODREMISION) AS COD   from remision r, REMISIONDETALLE EM where R.CODREMISION=EM.CODREMISION AND r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CODENTREGA," & vbCrLf & _
+                "isnull((Select  ISNULL(MAX(R.FECHAENTREGA),'') AS FEC  from remision r, REMISIONDETALLE EM where R.CODREMISION=EM.CODREMISION AND r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO),'') as FECHAENTREGA" & vbCrLf & _
                 "FROM VENTAS VE,VENTASDETALLE VD,PRODUCTOS P" & vbCrLf & _
                 "WHERE VD.CODVENTA=VE.CODVENTA" & vbCrLf & _
                 "AND  VD.CODPRODUCTO=P.CODPRODUCTO and VE.CODVENTA=@codigo_venta ORDER BY VD.LINEANUMERO"
@@ -227,7 +230,7 @@ Partial Public Class EntregaMercaderia
 
         Try
             cmd.CommandText = sql
-            cmd.Connection = sqlc
+            cmd.Connection = cnn
             cmd.Parameters.Clear()
             cmd.Parameters.AddWithValue("@codigo_venta", codigo_venta)
             da = New SqlDataAdapter(cmd)
@@ -235,7 +238,7 @@ Partial Public Class EntregaMercaderia
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            ser.Cerrar(sqlc)
+            ser.Cerrar(cnn)
         End Try
         Return d
     End Function
@@ -311,6 +314,7 @@ Partial Public Class EntregaMercaderia
                 Return dr
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                ser.Cerrar(cnn)
             Finally
         End Try
     End Function
@@ -337,6 +341,7 @@ Partial Public Class EntregaMercaderia
             dr = cmd.ExecuteReader
             Return dr
         Catch
+            ser.Cerrar(cnn)
         Finally
 
         End Try
