@@ -15,7 +15,7 @@ RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, ISNULL(RTRIM(P.DESPRODUCTO),'') AS DESPRODU
 P.CODMONEDA AS CODMONEDA, P.CODIVA AS CODIVA,  Ve.ESTADO AS ESTADO, Ve.DIRENVIO as DIRENVIO, 
 isnull((Select STR (SUM(EM.CANTIDAD),15,2) AS CANTI  from remision r, REMISIONDETALLE EM where R.CODREMISION=em.CODREMISION and r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CANTIDADENTREGA,
 isnull((Select MAX(R.CODREMISION) AS COD   from remision r, REMISIONDETALLE EM where R.CODREMISION=em.CODREMISION and r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CODENTREGA,
-isnull((Select  ISNULL(MAX(R.FECHAENTREGA),'') AS FEC  from remision r, REMISIONDETALLE EM where r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO),'') as FECHAENTREGA
+isnull((Select  ISNULL(MAX(R.FECHAENTREGA),'') AS FEC  from remision r, REMISIONDETALLE EM where R.CODREMISION=em.CODREMISION and r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO),'') as FECHAENTREGA
 FROM VENTAS VE,VENTASDETALLE VD,PRODUCTOS P
 WHERE VD.CODVENTA=VE.CODVENTA
 AND  VD.CODPRODUCTO=P.CODPRODUCTO and VE.CODVENTA=" & codigo_venta & " order by VD.LINEANUMERO "
@@ -25,7 +25,7 @@ RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, ISNULL(RTRIM(P.DESPRODUCTO),'') AS DESPRODU
 P.CODMONEDA AS CODMONEDA, P.CODIVA AS CODIVA,  VE.ESTADO AS ESTADO,VE.DIRENVIO as DIRENVIO, 
 isnull((Select STR (SUM(EM.CANTIDAD),15,2) AS CANTI  from remision r, REMISIONDETALLE EM where R.CODREMISION=em.CODREMISION and r.CODPRESUPUESTO = VD.CODPRESUPUESTO and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CANTIDADENTREGA,
 isnull((Select MAX(R.CODREMISION) AS COD   from remision r, REMISIONDETALLE EM where R.CODREMISION=em.CODREMISION and r.CODPRESUPUESTO = VD.CODPRESUPUESTO and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CODENTREGA,
-isnull((Select  ISNULL(MAX(R.FECHAENTREGA),'') AS FEC  from remision r, REMISIONDETALLE EM where r.CODPRESUPUESTO = VD.CODPRESUPUESTO and EM.CODPRODUCTO = VD.CODPRODUCTO),'') as FECHAENTREGA
+isnull((Select  ISNULL(MAX(R.FECHAENTREGA),'') AS FEC  from remision r, REMISIONDETALLE EM where R.CODREMISION=em.CODREMISION and r.CODPRESUPUESTO = VD.CODPRESUPUESTO and EM.CODPRODUCTO = VD.CODPRODUCTO),'') as FECHAENTREGA
 FROM PRESUPUESTOVENTAS VE,PRESUPUESTOVENTASDETALLE VD,PRODUCTOS P
 WHERE  VD.CODPRESUPUESTO=VE.CODPRESUPUESTO
 AND  VD.CODPRODUCTO=P.CODPRODUCTO and VE.CODPRESUPUESTO=" & codigo_venta & " order by VD.LINEANUMERO "
@@ -54,6 +54,8 @@ AND  VD.CODPRODUCTO=P.CODPRODUCTO and VE.CODPRESUPUESTO=" & codigo_venta & " ord
             dr = cmd.ExecuteReader
             Return dr
         Catch ex As Exception
+            ser.Cerrar(cnn)
+            Throw
         Finally
         End Try
     End Function
@@ -70,9 +72,11 @@ AND  VD.CODPRODUCTO=P.CODPRODUCTO and VE.CODPRESUPUESTO=" & codigo_venta & " ord
             While dr.Read
                 Cantidad = dr.Item("CANTIDADORDEN")
             End While
+            dr.Close()
             Return Cantidad
         Catch ex As Exception
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
 
@@ -114,9 +118,11 @@ AND  VD.CODPRODUCTO=P.CODPRODUCTO and VE.CODPRESUPUESTO=" & codigo_venta & " ord
             While dr.Read
                 Cantidad = dr.Item("PENDIENTE")
             End While
+            dr.Close()
             Return Cantidad
         Catch ex As Exception
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
 
@@ -135,9 +141,11 @@ AND  VD.CODPRODUCTO=P.CODPRODUCTO and VE.CODPRESUPUESTO=" & codigo_venta & " ord
             While dr.Read
                 Cantidad = dr.Item("PENDIENTE")
             End While
+            dr.Close()
             Return Cantidad
         Catch ex As Exception
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
 
@@ -156,9 +164,11 @@ AND  VD.CODPRODUCTO=P.CODPRODUCTO and VE.CODPRESUPUESTO=" & codigo_venta & " ord
             While dr.Read
                 Cantidad = dr.Item("PENDIENTE")
             End While
+            dr.Close()
             Return Cantidad
         Catch ex As Exception
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
 
@@ -177,9 +187,11 @@ from VENTASENTREGA VE where VE.CODORDENTRANSFER = " & codigo_orden & " and VE.CO
             While dr.Read
                 Cantidad = dr.Item("ORDENENTREGADA")
             End While
+            dr.Close()
             Return Cantidad
         Catch ex As Exception
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
 
@@ -187,7 +199,7 @@ from VENTASENTREGA VE where VE.CODORDENTRANSFER = " & codigo_orden & " and VE.CO
         ser = New BD.ABD
         cnn = ser.Abrir
         sql = ""
-        sql = " SELECT  isnull((Select RTRIM(MAX(S.NUMSUCURSAL)) AS DESSUC from VENTASENTREGA EM, SUCURSAL S,VENTASDETALLE VD  where EM.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO AND EM.CODSUCURSAL = S.CODSUCURSAL AND EM.CODPRODUCTO =" & codigo_de_producto & " AND EM.CODVENTA = " & codigo_venta & " GROUP BY S.NUMSUCURSAL), '') as DESCRISUCURSALENTREGA  "
+        sql = " SELECT  isnull((Select RTRIM(MAX(S.NUMSUCURSAL)) AS DESSUC from VENTASENTREGA EM, SUCURSAL S,VENTASDETALLE VD  where EM.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO AND EM.CODSUCURSAL = S.CODSUCURSAL AND EM.CODPRODUCTO =" & codigo_de_producto & " AND EM.CODVENTA = " & codigo_venta & "), '') as DESCRISUCURSALENTREGA  "
         Try
             cmd = New SqlCommand(sql, cnn)
             dr = cmd.ExecuteReader
@@ -270,7 +282,7 @@ from VENTASENTREGA VE where VE.CODORDENTRANSFER = " & codigo_orden & " and VE.CO
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(cnn)
         End Try
         Return nMoneda
@@ -331,9 +343,11 @@ from VENTASENTREGA VE where VE.CODORDENTRANSFER = " & codigo_orden & " and VE.CO
             While dr.Read
                 Cantidad = Math.Round(dr.Item("CANTIDADVENTA"), 2)
             End While
+            dr.Close()
             Return Cantidad
         Catch ex As Exception
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
 
@@ -352,7 +366,7 @@ from VENTASENTREGA VE where VE.CODORDENTRANSFER = " & codigo_orden & " and VE.CO
             End While
 
         Catch ex As Exception
-
+            Throw
         Finally
             dr.Close()
             ser.Cerrar(cnn)
