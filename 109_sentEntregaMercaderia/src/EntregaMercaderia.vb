@@ -73,6 +73,7 @@ Partial Public Class EntregaMercaderia
         ' The counter read, the line inserts, the DETPC and ORDENPREPARACION updates all run
         ' in this transaction. They are committed together at the end.
         myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "EntregaMercaderia")
+        Try
         cmds.Connection = cnn
         cmds.Transaction = myTrans
 
@@ -130,8 +131,9 @@ Partial Public Class EntregaMercaderia
 
 
 
+        Dim comprobanteRemision As String = CStr(codcomprobante_remision)
         If (codcomprobante_remision = 0) Then
-            codcomprobante_remision = CLng("NULL")
+            comprobanteRemision = "NULL"
         End If
 
         If (codigo_ordentransfer = "0") Then
@@ -143,6 +145,7 @@ Partial Public Class EntregaMercaderia
         End If
 
 
+        dr = Nothing
         If NuevaEntrega = True Then
 
 
@@ -227,7 +230,7 @@ Partial Public Class EntregaMercaderia
                                   "      set @NUMEROCOMPROBANTE1 = @NUMSUCURSAL + @NROTIMBRADO + replicate('0', 7 - len(@NUMORDEN)) + rtrim(@NUMORDEN)  " & vbCrLf & _
                                   "		select @EXISTE= isnull(max(CODENTREGA),0) from VENTASENTREGA  " & vbCrLf & _
                                   "       where NUMREMISION = @NUMEROCOMPROBANTE1 " & vbCrLf & _
-                                  "       and CODSUCURSAL = 7 " & vbCrLf & _
+                                  "       and CODSUCURSAL = " & codigoSuc & " " & vbCrLf & _
                                   "       AND NROTIMBRADO= @TIMBRADO " & vbCrLf & _
                                   "		if @EXISTE = 0  " & vbCrLf & _
                                   "			begin " & vbCrLf & _
@@ -252,7 +255,7 @@ Partial Public Class EntregaMercaderia
                                    "values((Select isnull(max(codEntrega), 0) +1 from VENTASENTREGA), " & codVenta & "," & codProducto & ", @pCantidad" & nroItem & ", " & vbCrLf &
                                    codigoSuc & ", @pFechaEntrega, " & (codUsuario) & ", " & (codEmpresa) & ", " & vbCrLf &
                                    "GETDATE(), /*@NUMORDEN*/@NUMEROCOMPROBANTE , @pFechaTermino, @pCodVehiculo, " & vbCrLf &
-                                   "@pCodChofer, @pDireccion ," & codcomprobante_remision & ", @pCodOrdenTransfer, @pNroFactFlete, " & vbCrLf &
+                                   "@pCodChofer, @pDireccion ," & comprobanteRemision & ", @pCodOrdenTransfer, @pNroFactFlete, " & vbCrLf &
                                    " @pKmsRecorridos, @pPrecioFlete, @pIvaFlete, @pTimbrado, @pNroOrden, @pVersion," & vbCrLf &
                                    " " & responsableremision & "," & responsablecosto & "," & condNegociacion & "," & motivoemision & ", @pSerie, @pInicioValidez) " & vbCrLf &
                                     "update DETPC set ULTIMO = @NUMORDEN " & vbCrLf &
@@ -283,7 +286,7 @@ Partial Public Class EntregaMercaderia
                                   "      set @NUMEROCOMPROBANTE1 = @NUMSUCURSAL + @NROTIMBRADO + replicate('0', 7 - len(@NUMORDEN)) + rtrim(@NUMORDEN) " & vbCrLf & _
                                   "		select @EXISTE= isnull(max(CODENTREGA),0) from VENTASENTREGA  " & vbCrLf & _
                                   "       where NUMREMISION = @NUMEROCOMPROBANTE1 " & vbCrLf & _
-                                  "       and CODSUCURSAL = 7 " & vbCrLf & _
+                                  "       and CODSUCURSAL = " & codigoSuc & " " & vbCrLf & _
                                   "       AND NROTIMBRADO= @TIMBRADO " & vbCrLf & _
                                   "		if @EXISTE = 0  " & vbCrLf & _
                                   "			begin " & vbCrLf & _
@@ -304,7 +307,7 @@ Partial Public Class EntregaMercaderia
                                        "values((select isnull(max(codEntrega), 0) +1 from VENTASENTREGA), " & codVenta & "," & codProducto & ", @pCantidad" & nroItem & ", " & vbCrLf &
                                        codigoSuc & ", @pFechaEntrega, " & (codUsuario) & ", " & (codEmpresa) & ", " & vbCrLf &
                                        "GETDATE(), /*@NUMORDEN*/@NUMEROCOMPROBANTE , @pFechaTermino, @pCodVehiculo, " & vbCrLf &
-                                       "@pCodChofer, @pDireccion ," & codcomprobante_remision & ", @pCodOrdenTransfer, @pNroFactFlete, " & vbCrLf &
+                                       "@pCodChofer, @pDireccion ," & comprobanteRemision & ", @pCodOrdenTransfer, @pNroFactFlete, " & vbCrLf &
                                        " @pKmsRecorridos, @pPrecioFlete, @pIvaFlete, @pTimbrado, @pNroOrden, @pVersion, " & vbCrLf &
                                        " " & responsableremision & "," & responsablecosto & "," & condNegociacion & "," & motivoemision & ", @pSerie, @pInicioValidez) " & vbCrLf &
                                         "update DETPC set ULTIMO = @NUMORDEN " & vbCrLf &
@@ -335,7 +338,7 @@ Partial Public Class EntregaMercaderia
                                        "values((select isnull(max(codEntrega), 0) +1 from VENTASENTREGA), " & codVenta & "," & codProducto & ", @pCantidad" & nroItem & ", " & vbCrLf &
                                        codigoSuc & ", @pFechaEntrega, " & (codUsuario) & ", " & (codEmpresa) & ", " & vbCrLf &
                                        "@pFecGra, /*@NUMORDEN*/@NUMEROCOMPROBANTE , @pFechaTermino, @pCodVehiculo, " & vbCrLf &
-                                       "@pCodChofer, @pDireccion ," & codcomprobante_remision & ", @pCodOrdenTransfer, @pNroFactFlete, " & vbCrLf &
+                                       "@pCodChofer, @pDireccion ," & comprobanteRemision & ", @pCodOrdenTransfer, @pNroFactFlete, " & vbCrLf &
                                        " @pKmsRecorridos, @pPrecioFlete, @pIvaFlete, @pTimbrado, @pNroOrden, @pVersion, " & vbCrLf &
                                        " " & responsableremision & "," & responsablecosto & "," & condNegociacion & "," & motivoemision & ", @pSerie, @pInicioValidez) " & vbCrLf &
                                        "select @CODENTREGA as CODIGO "
@@ -370,14 +373,16 @@ Partial Public Class EntregaMercaderia
             cmds.Parameters.AddWithValue("@pVersion", If(UL_VERSION, String.Empty))
             cmds.Parameters.AddWithValue("@pSerie", If(NroSerie, String.Empty))
             cmds.Parameters.AddWithValue("@pInicioValidez", ValorONulo(Iniciovalideztimbrado))
-            cmds.CommandText = sql2
-            dr = cmds.ExecuteReader
+            If sql2 <> "" Then
+                cmds.CommandText = sql2
+                dr = cmds.ExecuteReader
+            End If
 
         End If
 
         ' The first result set holds the CODIGO of the first delivery line. That value
         ' replaces the preliminary cod1 taken from Maximo.
-        If (dr.HasRows) Then
+        If (dr IsNot Nothing AndAlso dr.HasRows) Then
             Dim atras As Boolean
             dr.Read()
             cod1 = dr("CODIGO")
@@ -386,6 +391,12 @@ Partial Public Class EntregaMercaderia
         End If
         myTrans.Commit()
         Return cod1
+        Catch
+            If myTrans.Connection IsNot Nothing Then myTrans.Rollback()
+            Throw
+        Finally
+            cnn.Close()
+        End Try
 
         Dim Ex As SqlException
     End Function
