@@ -660,6 +660,7 @@ Public Class Paganzas
                                     cmd.Parameters.AddWithValue("@FECHAAPLICACION", If(FechaCobro, ""))
                                     cmd.ExecuteNonQuery()
                                     cmd.Parameters.Clear()
+                                    DetFactura.Rows(x).Item("Importe") = DetFactura.Rows(x).Item("Importe") - p_SaldoMonedaFC2
 
                                     '---------------------##################----------------------------------------------------
 
@@ -966,7 +967,7 @@ Public Class Paganzas
  "FROM PAGANZAS CO   " &
  "WHERE CO.CODPAGANZAS =  " & CODPAGANZAS & "  AND CO.CODEMPRESA = @EMPRE  "
         cmd = New SqlCommand(sql, cnn)
-        dr = cmd.ExecuteReader
+        dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         Return dr
 
     End Function
@@ -997,7 +998,7 @@ Public Class Paganzas
  "GROUP BY CODPAGANZAS, CODCOMPRA, NUMEROCUOTA "
 
         cmd = New SqlCommand(sql, cnn)
-        dr = cmd.ExecuteReader
+        dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         Return dr
 
     End Function
@@ -1140,7 +1141,7 @@ Public Class Paganzas
             & " ORDER BY FECHA "
 
         cmd = New SqlCommand(sql, cnn)
-        dr = cmd.ExecuteReader
+        dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         Return dr
 
     End Function
@@ -1175,7 +1176,7 @@ Public Class Paganzas
      & " GROUP BY AP.CODAPLICACION, FA.CODCOMPRA, FA.NUMEROCUOTA "
 
         cmd = New SqlCommand(sql, cnn)
-        dr = cmd.ExecuteReader
+        dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         Return dr
 
     End Function
@@ -1934,6 +1935,7 @@ Public Class Paganzas
             da = New SqlDataAdapter(cmd)
             da.Fill(dtFacAfectadas)
         Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
 
 
         Finally
@@ -1965,6 +1967,7 @@ Public Class Paganzas
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCuotas)
         Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
 
 
         Finally
@@ -2010,6 +2013,7 @@ Public Class Paganzas
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDatosFacturas)
         Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
 
 
         Finally
@@ -2059,6 +2063,8 @@ Public Class Paganzas
             dr = cmd.ExecuteReader
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
+            Throw
         End Try
         Return dr
 
