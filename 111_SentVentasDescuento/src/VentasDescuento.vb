@@ -280,7 +280,6 @@ Public Class VentasDescuento
                     Return 0
                 End If
             End Try
-            MsgBox("Error" & vbCrLf & ex.Message)
             Return 0
         Finally
             ser.Cerrar(cnn)
@@ -958,10 +957,10 @@ Public Class VentasDescuento
                         sql = "INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, " & _
                            "STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) " & _
                            "VALUES (" & detalles.Rows(i).Item("Codproducto") & ", " & codSucursal & ", '" & _
-                           Funcion.Cadenas.Reemplazar(detalles.Rows(i).Item("Cantidad"), ",", ".") & "' *-1, 0, '" & fechaVenta & "', '" & strFecha & "')"
+                           CStr(detalles.Rows(i).Item("Cantidad")).Replace(".", "").Replace(",", ".") & "' *-1, 0, '" & fechaVenta & "', '" & strFecha & "')"
                     Else
                         sql = ""
-                        sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - '" & Funcion.Cadenas.Reemplazar(detalles.Rows(i).Item("Cantidad"), ",", ".") & _
+                        sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - '" & CStr(detalles.Rows(i).Item("Cantidad")).Replace(".", "").Replace(",", ".") & _
                         "' WHERE CODSUCURSAL = " & codSucursal & " AND CODPRODUCTO = " & detalles.Rows(i).Item("Codproducto") & ""
                     End If
                     cmd.CommandText = sql
@@ -1232,9 +1231,10 @@ Public Class VentasDescuento
         Try
             cmd = New SqlCommand(sql, cnn)
             cmd.CommandTimeout = 5000
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch ex As Exception
+            ser.Cerrar(cnn)
             MsgBox(ex.ToString)
         Finally
         End Try
@@ -1318,7 +1318,9 @@ Public Class VentasDescuento
             cmd = New SqlCommand(sql, cnn)
             dr = cmd.ExecuteReader
             Return dr
-        Catch
+        Catch ex As Exception
+            ser.Cerrar(cnn)
+            Throw
         Finally
         End Try
 
@@ -1490,7 +1492,7 @@ Public Class VentasDescuento
                         Dim Dif, DifImporte As Decimal
 
                         For NumeroCuo = 1 To CantidadCu
-                            fecha = fecha.AddDays(DiasVenc)
+                            If NumeroCuo > 1 Then fecha = fecha.AddDays(DiasVenc)
                             SumCuotas = SumCuotas + ImporteCuota
                             If NumeroCuo = CantidadCu Then
                                 Select Case SumCuotas
@@ -1660,8 +1662,9 @@ Public Class VentasDescuento
             da.Fill(ds)
             ser.Cerrar(cnn)
             Return ds
-        Catch
-
+        Catch ex As Exception
+            ser.Cerrar(cnn)
+            Throw
         Finally
         End Try
 
@@ -1828,6 +1831,8 @@ Public Class VentasDescuento
             End Try
             Return False
         Finally
+            cmd.CommandType = CommandType.Text
+            cmd.Parameters.Clear()
             cnn.Close()
         End Try
 
@@ -1906,7 +1911,7 @@ Public Class VentasDescuento
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtProducto)
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -2095,7 +2100,7 @@ Public Class VentasDescuento
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -2123,7 +2128,7 @@ Public Class VentasDescuento
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtDetalle)
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
