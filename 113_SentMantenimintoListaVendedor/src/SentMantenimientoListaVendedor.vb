@@ -183,6 +183,7 @@ Public Class SentMantenimientoListaVendedor
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCodigo)
         Catch ex As Exception
+            MsgBox(ex.ToString)
 
         Finally
             ser.Cerrar(sqlc)
@@ -206,6 +207,7 @@ Public Class SentMantenimientoListaVendedor
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
+            MsgBox(ex.ToString)
 
         Finally
             ser.Cerrar(sqlc)
@@ -249,6 +251,9 @@ Public Class SentMantenimientoListaVendedor
             End Try
         Finally
             cmd.Parameters.Clear()
+            If sqlc.State <> ConnectionState.Closed Then
+                ser.Cerrar(sqlc)
+            End If
         End Try
     End Function
     Function ExisteDetalleCosto(ByVal Codigo_Producto As String, ByVal Codigo_Sucursal As Long, ByVal Codigo_Empresa As Long) As Boolean
@@ -280,6 +285,9 @@ Public Class SentMantenimientoListaVendedor
             End Try
         Finally
             cmd.Parameters.Clear()
+            If sqlc.State <> ConnectionState.Closed Then
+                ser.Cerrar(sqlc)
+            End If
         End Try
     End Function
 
