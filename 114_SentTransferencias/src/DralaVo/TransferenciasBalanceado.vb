@@ -172,12 +172,12 @@ Partial Public Class TransferenciasBalanceado
                         indice += 1
                         cantidadTotal += CDec(detalles.Rows(i)("Cantidad"))
                         costoPromedio += CDec(detalles.Rows(i)("CostoPromedio"))
+                        CostoTotal += CDec(detalles.Rows(i)("Cantidad")) * CDec(detalles.Rows(i)("CostoPromedio"))
                     End If
                 Next
                 ' costoPromedio here is the sum of the row costs and is never divided. For
                 ' example, rows 10 at 2 and 5 at 3 give a sum of 5, a quantity of 15 and
-                ' CostoTotal 75.
-                CostoTotal = costoPromedio * cantidadTotal
+                ' CostoTotal 35, the sum of quantity times cost per row.
                 CostoTotalS = Math.Round(CostoTotal, 5).ToString
                 CostoTotalS = CostoTotalS.Replace(".", "")
                 CostoTotalS = CostoTotalS.Replace(",", ".")
@@ -317,16 +317,18 @@ Partial Public Class TransferenciasBalanceado
                     sql = ""
                     sql = " UPDATE PRODUCCIONPOLLO SET COSTOACTUAL = COSTOACTUAL + " & CostototalS & " WHERE CODPRODUCCION = " & codProduccion
                     ' With a lot, the branch product cost changes only when the batch has birds.
-                    ' Without a lot, it always changes.
+                    ' Without a lot, the same holds.
                     If cantidadActual > 0 Then
                         sql &= "  UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE + " & CostototalS & " WHERE CODPRODUCTO = " & CODPOLLITO & " AND CODSUCURSAL = " & codSucursal & " AND CODSUCLOTE = @CODLOTE"
                     End If
                 Else
                     sql = ""
                     sql = " UPDATE PRODUCCIONPOLLO SET COSTOACTUAL = COSTOACTUAL + " & CostototalS & _
-                          " WHERE CODPRODUCCION = " & codProduccion & vbCrLf & _
-                          "  UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE + " & CostototalS & _
-                          " WHERE CODPRODUCTO = " & CODPOLLITO & " AND CODSUCLOTE IS NULL AND CODSUCURSAL = " & codSucursal
+                          " WHERE CODPRODUCCION = " & codProduccion & vbCrLf
+                    If cantidadActual > 0 Then
+                        sql &= "  UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE + " & CostototalS & _
+                              " WHERE CODPRODUCTO = " & CODPOLLITO & " AND CODSUCLOTE IS NULL AND CODSUCURSAL = " & codSucursal
+                    End If
                 End If
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
@@ -375,7 +377,7 @@ Partial Public Class TransferenciasBalanceado
 
     ''' <summary>
     ''' Registers a weighbridge ticket and an audit entry. Returns the ticket code, or 0 when the
-    ''' connection or transaction cannot be opened.
+    ''' connection or transaction cannot be opened or the ticket is not saved.
     ''' </summary>
     Public Function InsertarBascula(ByVal NUMBASCULA As String, ByVal NUMTICKETBAL As String, ByVal FECHA As String, _
                                     ByVal EMPORINGEN As String, ByVal EMPDESTINO As String, ByVal NUMREMISION As String, _
@@ -457,6 +459,7 @@ Partial Public Class TransferenciasBalanceado
             Catch ex As Exception
 
                 MsgBox(ex.ToString)
+                error_ = False
                 Try
                     myTrans.Rollback("insertarBascula")
                 Catch ex2 As SqlException
