@@ -153,10 +153,10 @@ Partial Public Class TransferenciasProduccion
         Catch ex As Exception
             MsgBox(ex.ToString)
             ' Rollback with the name given at BeginTransaction undoes the whole transaction. If
-            ' the rollback itself throws a SqlException, False is still returned.
+            ' the rollback itself throws, False is still returned.
             Try
                 myTrans.Rollback("ProduccionDevolucion")
-            Catch ex2 As SqlException
+            Catch ex2 As Exception
                 MsgBox(ex2.ToString)
                 If myTrans.Connection IsNot Nothing Then
                     Return False
