@@ -367,7 +367,7 @@ Partial Public Class TransferenciasBalanceado
                 Dim cantActParaCosto As Decimal
                 cantActParaCosto = funcion.Descripcion_Tabla("''), (CANTIDADACTUAL", "PRODUCCIONPOLLO", "CODPRODUCCION", CodProduccion, CodEmpresa)
                 For i = 0 To detalles.Rows.Count - 1
-                    If detalles.Rows(0)("CodProducto") = CODPOLLO Then
+                    If detalles.Rows(i)("CodProducto") = CODPOLLO Then
                         CantidadReal = detalles.Rows(i)("Cantidad")
                         Cant = Math.Round(CantidadReal, 5).ToString
                         Cant = Cant.Replace(".", "")
@@ -412,7 +412,7 @@ Partial Public Class TransferenciasBalanceado
             End If
             If actualizarProduccionDevolucion = True Then
                 Dim CodProduccion As Long
-                If CodLote <> "0" Then
+                If CodLote <> "NULL" Then
                     CodProduccion = funcion.Validar_Tabla("CODPRODUCCION", "PRODUCCIONPOLLO", "FECHAFIN IS NULL AND CODSUCLOTE = " & CodLoteOrigen & " AND CODSUCURSAL", SucursalOrigen, CodEmpresa)
                 Else
                     CodProduccion = funcion.Validar_Tabla("CODPRODUCCION", "PRODUCCIONPOLLO", "FECHAFIN IS NULL AND CODSUCLOTE IS NULL AND CODSUCURSAL", SucursalOrigen, CodEmpresa)
@@ -461,12 +461,14 @@ Partial Public Class TransferenciasBalanceado
                     vCotizToma = funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", CodProduccion, CodEmpresa)
                     costoTotal = costoTotal * Cotizacion1 / vCotizToma
                 End If
-                costoTotal = costoTotal / cantActParaCosto
+                If cantActParaCosto > 0 Then
+                    costoTotal = costoTotal / cantActParaCosto
+                End If
                 Dim gc As String
                 gc = Math.Round(costoTotal, 5).ToString
                 gc = gc.Replace(".", "")
                 gc = gc.Replace(",", ".")
-                If CodLote <> "0" Then
+                If CodLote <> "NULL" Then
                     sql = ""
                     sql = " UPDATE PRODUCCIONPOLLO SET COSTOACTUAL = COSTOACTUAL - " & gc & " WHERE CODPRODUCCION = " & CodProduccion & vbCrLf & _
                     " UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE - " & gc & " WHERE CODPRODUCTO = " & CODPOLLITO & " AND CODSUCURSAL = " & SucursalOrigen & " AND CODSUCLOTE = " & CodLote
@@ -632,7 +634,9 @@ Partial Public Class TransferenciasBalanceado
                     vCotizToma = funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", CodProduccion, CodEmpresa)
                     costoTotal = costoTotal * Cotizacion1 / vCotizToma
                 End If
-                costoTotal = costoTotal / cantActParaCosto
+                If cantActParaCosto > 0 Then
+                    costoTotal = costoTotal / cantActParaCosto
+                End If
                 Dim gc As String
                 gc = Math.Round(costoTotal, 5).ToString
                 gc = gc.Replace(".", "")
@@ -768,7 +772,7 @@ Partial Public Class TransferenciasBalanceado
             ElseIf CodTicketBal = "" Or CodTicketBal = "0" Then
                 If Not datosBal Is Nothing Then
 
-                    Dim campoVal As String = If(detalles.Rows(0)("codigo") Is Nothing, "", detalles.Rows(0)("codigo"))
+                    Dim campoVal As String = If(IsDBNull(detalles.Rows(0)("codigo")), "", detalles.Rows(0)("codigo"))
                     Dim campoCant As Object = If(detalles.Rows(0)("cantidad") Is Nothing, "", detalles.Rows(0)("cantidad"))
 
                     Dim cantidadB As String = Replace(CStr(campoCant), ",", ".")
