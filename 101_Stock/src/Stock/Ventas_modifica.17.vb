@@ -490,7 +490,9 @@ Partial Public Class Ventas_modifica
                 If (TextBox5.Text.Trim >= detTarjeta.Rows(i)("DesdeCodigo") And
                     TextBox5.Text.Trim <= detTarjeta.Rows(i)("HastaCodigo") Or
                     TextBox20.Text.Trim >= detTarjeta.Rows(i)("DesdeCodigo") And
-                    TextBox20.Text.Trim <= detTarjeta.Rows(i)("HastaCodigo")) And Me.EstadoDetalle3 = 0 And
+                    TextBox20.Text.Trim <= detTarjeta.Rows(i)("HastaCodigo") Or
+                    TextBox5.Text.Trim <= detTarjeta.Rows(i)("DesdeCodigo") And
+                    TextBox20.Text.Trim >= detTarjeta.Rows(i)("HastaCodigo")) And Me.EstadoDetalle3 = 0 And
                     detTarjeta.Rows(i)("CodProducto") = TextBox9.Tag Then
                     Mensaje("El Rango ingresado no es válido...", WinPopup1)
                     TextBox5.Focus()
