@@ -505,7 +505,9 @@ Namespace Stock
                             dgSimcard.DataSource = Nothing
                         Else
                             For Lin = 0 To detSimcard.Rows.Count - 1
-                                detSimcard.Rows(Lin)("Lin") = Lin + 1
+                                If detSimcard.Rows(Lin).RowState <> DataRowState.Deleted Then
+                                    detSimcard.Rows(Lin)("Lin") = Lin + 1
+                                End If
 
                             Next
                         End If
