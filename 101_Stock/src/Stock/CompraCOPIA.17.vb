@@ -598,7 +598,9 @@ Partial Public Class CompraCOPIA
             EstadoDetalle7 = 1
             Linea_7 = 0
             For FilaImplicita = 0 To detSimcard.Rows.Count - 1
-                detSimcard.Rows(FilaImplicita).Item("Lin") = FilaImplicita + 1
+                If detSimcard.Rows(FilaImplicita).RowState <> DataRowState.Deleted Then
+                    detSimcard.Rows(FilaImplicita).Item("Lin") = FilaImplicita + 1
+                End If
             Next
             If detSimcard.Rows.Count = 0 Then
                 dgSimcard.TableStyles.Clear()
