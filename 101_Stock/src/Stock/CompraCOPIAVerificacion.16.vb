@@ -405,7 +405,9 @@ Partial Public Class CompraCOPIAVerificacion
             EstadoDetalle7 = 1
             Linea_7 = 0
             For i = 0 To detSimcard.Rows.Count - 1
-                detSimcard.Rows(i).Item("Lin") = i + 1
+                If detSimcard.Rows(i).RowState <> DataRowState.Deleted Then
+                    detSimcard.Rows(i).Item("Lin") = i + 1
+                End If
             Next
             If detSimcard.Rows.Count = 0 Then
                 dgSimcard.TableStyles.Clear()
