@@ -503,7 +503,9 @@ Partial Public Class DevolucionTORVELIX
                 cont = 0
 
                 For cont = 0 To detSimcard.Rows.Count - 1
-                    detSimcard.Rows(cont).Item("Lin") = cont + 1
+                    If detSimcard.Rows(cont).RowState <> DataRowState.Deleted Then
+                        detSimcard.Rows(cont).Item("Lin") = cont + 1
+                    End If
                 Next
                 If detSimcard.Rows.Count = 0 Then
                     dgSimcard.TableStyles.Clear()
