@@ -497,7 +497,9 @@ Partial Public Class TransferenciasModificacion
             ' Lin is renumbered 1..n after a delete. The grid click handlers use Lin as a row
             ' index, so without this they would pick the wrong row.
             For line = 0 To detSimcard.Rows.Count - 1
-                detSimcard.Rows(line).Item("Lin") = line + 1
+                If detSimcard.Rows(line).RowState <> DataRowState.Deleted Then
+                    detSimcard.Rows(line).Item("Lin") = line + 1
+                End If
 
             Next
 
