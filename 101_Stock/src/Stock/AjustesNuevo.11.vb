@@ -255,7 +255,8 @@ Partial Public Class AjustesNuevo
 
             For i As Long = 0 To Me.detTarjetas.Rows.Count - 1
                 If (((Me.TextBox5.Text.Trim >= Me.detTarjetas.Rows(i).Item("DesdeCodigo") And Me.TextBox5.Text.Trim <= Me.detTarjetas.Rows(i).Item("HastaCodigo")) Or _
-                     (Me.TextBox20.Text.Trim >= Me.detTarjetas.Rows(i).Item("DesdeCodigo") And Me.TextBox20.Text.Trim <= Me.detTarjetas.Rows(i).Item("HastaCodigo"))) _
+                     (Me.TextBox20.Text.Trim >= Me.detTarjetas.Rows(i).Item("DesdeCodigo") And Me.TextBox20.Text.Trim <= Me.detTarjetas.Rows(i).Item("HastaCodigo")) Or _
+                     (Me.TextBox5.Text.Trim <= Me.detTarjetas.Rows(i).Item("DesdeCodigo") And Me.TextBox20.Text.Trim >= Me.detTarjetas.Rows(i).Item("HastaCodigo"))) _
                       And Me.EstadoDetalle8 = 0) And Me.detTarjetas.Rows(i).Item("CodProducto") = Me.TextBox9.Tag Then
                     Mensaje("El Rango ingresado no es válido...", Me.WinPopup1)
                     Me.TextBox5.Focus()
@@ -358,7 +359,8 @@ Partial Public Class AjustesNuevo
             Dim cantCargada As Decimal = 0
             For i As Long = 0 To Me.detTarjetas.Rows.Count - 1
                 If (((Me.TextBox5.Text.Trim >= Me.detTarjetas.Rows(i).Item("DesdeCodigo") And Me.TextBox5.Text.Trim <= Me.detTarjetas.Rows(i).Item("HastaCodigo")) Or _
-                     (Me.TextBox20.Text.Trim >= Me.detTarjetas.Rows(i).Item("DesdeCodigo") And Me.TextBox20.Text.Trim <= Me.detTarjetas.Rows(i).Item("HastaCodigo"))) _
+                     (Me.TextBox20.Text.Trim >= Me.detTarjetas.Rows(i).Item("DesdeCodigo") And Me.TextBox20.Text.Trim <= Me.detTarjetas.Rows(i).Item("HastaCodigo")) Or _
+                     (Me.TextBox5.Text.Trim <= Me.detTarjetas.Rows(i).Item("DesdeCodigo") And Me.TextBox20.Text.Trim >= Me.detTarjetas.Rows(i).Item("HastaCodigo"))) _
                       And Me.EstadoDetalle8 = 0) And Me.detTarjetas.Rows(i).Item("CodProducto") = Me.TextBox9.Tag Then
                     Mensaje("El Rango ingresado no es válido...", Me.WinPopup1)
                     Me.TextBox5.Focus()
