@@ -321,14 +321,16 @@ Partial Public Class CompraCOPIA
         Dim Grilla As Long
 
         For Grilla = 0 To detTarjeta.Rows.Count - 1
-            ' Rejects the range if either end falls inside a range already listed for the same
-            ' product. It runs only while EstadoDetalle8 = 1. The comparison is between strings,
+            ' Rejects the range if either end falls inside, or it encloses, a range already listed
+            ' for the same product. It runs only while EstadoDetalle8 = 1. The comparison is between strings,
             ' so it follows numeric order only because both ends have the same length and the
             ' stored ends are zero-padded to that length.
             If ((TextBox5.Text.Trim >= detTarjeta.Rows(Grilla).Item("DesdeCodigo") And _
                TextBox5.Text.Trim <= detTarjeta.Rows(Grilla).Item("HastaCodigo")) Or _
                (TextBox20.Text.Trim >= detTarjeta.Rows(Grilla).Item("DesdeCodigo") And _
-               TextBox20.Text.Trim <= detTarjeta.Rows(Grilla).Item("HastaCodigo"))) And EstadoDetalle8 = 1 And detTarjeta.Rows(Grilla).Item("CodProducto") = TextBox9.Tag Then
+               TextBox20.Text.Trim <= detTarjeta.Rows(Grilla).Item("HastaCodigo")) Or _
+               (TextBox5.Text.Trim <= detTarjeta.Rows(Grilla).Item("DesdeCodigo") And _
+               TextBox20.Text.Trim >= detTarjeta.Rows(Grilla).Item("HastaCodigo"))) And EstadoDetalle8 = 1 And detTarjeta.Rows(Grilla).Item("CodProducto") = TextBox9.Tag Then
                 Mensaje("El Rango ingresado no es válido...", WinPopup1)
                 TextBox5.Focus()
                 Exit Sub
