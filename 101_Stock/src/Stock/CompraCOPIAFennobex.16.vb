@@ -335,7 +335,9 @@ Partial Public Class CompraCOPIAFennobex
             If ((TextBox5.Text.Trim >= detTarjeta.Rows(i)("DesdeCodigo") And _
                     TextBox5.Text.Trim <= detTarjeta.Rows(i)("HastaCodigo")) Or _
                     (TextBox20.Text.Trim >= detTarjeta.Rows(i)("DesdeCodigo") And _
-                    TextBox20.Text.Trim <= detTarjeta.Rows(i)("HastaCodigo"))) And _
+                    TextBox20.Text.Trim <= detTarjeta.Rows(i)("HastaCodigo")) Or _
+                    (TextBox5.Text.Trim <= detTarjeta.Rows(i)("DesdeCodigo") And _
+                    TextBox20.Text.Trim >= detTarjeta.Rows(i)("HastaCodigo"))) And _
                     EstadoDetalle8 = 1 And _
                     detTarjeta.Rows(i)("CodProducto") = TextBox9.Tag Then
 
