@@ -196,11 +196,12 @@ Partial Public Class CompraCOPIAVerificacion
 
         While i <= detTarjeta.Rows.Count - 1
             ' This compares strings, not numbers. That lines up with numeric order only while
-            ' every stored code has the same length as the typed numbers. Only the two endpoints
-            ' are tested against each stored range of the same product, and only in add mode
+            ' every stored code has the same length as the typed numbers. The range is refused when
+            ' an end falls inside, or it encloses, a stored range of the same product, only in add mode
             ' (EstadoDetalle8 = 1).
             If ((TextBox5.Text.Trim >= detTarjeta.Rows(i).Item("DesdeCodigo") And TextBox5.Text.Trim <= detTarjeta.Rows(i).Item("HastaCodigo")) _
-                Or (TextBox20.Text.Trim >= detTarjeta.Rows(i).Item("DesdeCodigo") And TextBox20.Text.Trim <= detTarjeta.Rows(i).Item("HastaCodigo"))) _
+                Or (TextBox20.Text.Trim >= detTarjeta.Rows(i).Item("DesdeCodigo") And TextBox20.Text.Trim <= detTarjeta.Rows(i).Item("HastaCodigo")) _
+                Or (TextBox5.Text.Trim <= detTarjeta.Rows(i).Item("DesdeCodigo") And TextBox20.Text.Trim >= detTarjeta.Rows(i).Item("HastaCodigo"))) _
                 And (EstadoDetalle8 = 1) And detTarjeta.Rows(i).Item("CodProducto") = TextBox9.Tag Then
                 Mensaje("El Rango ingresado no es válido...", WinPopup1)
                 TextBox5.Focus()
