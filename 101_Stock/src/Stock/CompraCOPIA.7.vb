@@ -187,6 +187,7 @@ Partial Public Class CompraCOPIA
                             detDsn.DefaultView.RowFilter = ""
                             Exit Sub
                         End If
+                        detDsn.DefaultView.RowFilter = ""
                     End If
                 Next
                 For i = 0 To detCompra.Rows.Count - 1
@@ -199,6 +200,7 @@ Partial Public Class CompraCOPIA
                             detSimcard.DefaultView.RowFilter = ""
                             Exit Sub
                         End If
+                        detSimcard.DefaultView.RowFilter = ""
                     End If
                 Next
                 For i = 0 To detFormaPago.Rows.Count - 1
