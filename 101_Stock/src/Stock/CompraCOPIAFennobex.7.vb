@@ -199,6 +199,7 @@ Partial Public Class CompraCOPIAFennobex
                         detDsn.DefaultView.RowFilter = ""
                         Exit Sub
                     End If
+                    detDsn.DefaultView.RowFilter = ""
                 End If
             Next
             'controlar la cantidad de simcard y los numeros ingresados
@@ -214,6 +215,7 @@ Partial Public Class CompraCOPIAFennobex
                         detSimcard.DefaultView.RowFilter = ""
                         Exit Sub
                     End If
+                    detSimcard.DefaultView.RowFilter = ""
                 End If
             Next
             For c = 0 To detFormaPago.Rows.Count - 1
