@@ -149,6 +149,7 @@ Partial Public Class AjustesNuevo
                     detDsn.DefaultView.RowFilter = ""
                     dgDetalle.Select(vi) : Exit Sub
                 End If
+                detDsn.DefaultView.RowFilter = ""
             End If
         Next
 
@@ -168,6 +169,7 @@ Partial Public Class AjustesNuevo
                     detSimcard.DefaultView.RowFilter = ""
                     dgDetalle.Select(vi) : Exit Sub
                 End If
+                detSimcard.DefaultView.RowFilter = ""
             End If
         Next
         ' The button caption selects the action: "&Grabar" inserts a new voucher, any other
