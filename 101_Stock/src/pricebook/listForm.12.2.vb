@@ -48,6 +48,8 @@ Partial Public Class listForm
             printselect = MsgBox("Press YES to print Selected Items Only" + Chr(13) + "Press NO to print All items.", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "More than one Item was selected")
             If printselect = vbCancel Then Exit Sub
             If printselect <> vbYes Then printselect = 0
+        Else
+            printselect = 0
         End If
 
         ' With stockall 6 every item passes the filter below. With 7, only items whose
@@ -261,6 +263,8 @@ Partial Public Class listForm
             printselect = MsgBox("Press YES to print Selected Items Only" + Chr(13) + "Press NO to print All items.", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "More than one Item was selected")
             If printselect = vbCancel Then Exit Sub
             If printselect <> vbYes Then printselect = 0
+        Else
+            printselect = 0
         End If
 
         If priceform.nonStockCk.Checked = True Then
@@ -309,6 +313,8 @@ Partial Public Class listForm
             printselect = MsgBox("Press YES to print Selected Items Only" + Chr(13) + "Press NO to print All items.", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "More than one Item was selected")
             If printselect = vbCancel Then Exit Sub
             If printselect <> vbYes Then printselect = 0
+        Else
+            printselect = 0
         End If
         stockheld = MsgBox("Press Yes to print only if tagged as 'Stock Held Items'" + Chr(13) + "else press No", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, " PRINT LIST ")
         If stockheld = vbCancel Then Exit Sub
@@ -362,6 +368,8 @@ Partial Public Class listForm
             printselect = MsgBox("Press YES to print Selected Items Only" + Chr(13) + "Press NO to print All items.", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "More than one Item was selected")
             If printselect = vbCancel Then Exit Sub
             If printselect <> vbYes Then printselect = 0
+        Else
+            printselect = 0
         End If
 
         If priceform.nonStockCk.Checked = True Then
@@ -417,6 +425,8 @@ Partial Public Class listForm
             printselect = MsgBox("Press YES to print Selected Items Only" + Chr(13) + "Press NO to print All items.", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "More than one Item was selected")
             If printselect = vbCancel Then Exit Sub
             If printselect <> vbYes Then printselect = 0
+        Else
+            printselect = 0
         End If
 
         If priceform.nonStockCk.Checked = True Then
