@@ -270,6 +270,8 @@ GetitErr:
                 printselect = MsgBox("Press YES to print Selected Items Only" & vbCr & "Press NO to print All items.", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "More than one Item was selected")
                 If printselect = 2 Then Exit Sub
                 If Not printselect = 6 Then printselect = 0
+            Else
+                printselect = 0
             End If
 
             ' stockall uses the same 6/7 codes as a Yes/No answer, so the checkbox and a dialog
@@ -304,6 +306,8 @@ GetitErr:
                 printselect = MsgBox("Press YES to print Selected Items Only" & vbCr & "Press NO to print All items.", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "More than one Item was selected")
                 If printselect = 2 Then Exit Sub
                 If Not printselect = 6 Then printselect = 0
+            Else
+                printselect = 0
             End If
             stockheld = MsgBox("Press YES to print parts with stock <> 0 " & vbCr & _
                       "Press NO to print all Stock Items listed or selected'.", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, " PRINT LIST ")
@@ -335,6 +339,8 @@ GetitErr:
                 printselect = MsgBox("Press YES to print Selected Items Only" & vbCr & "Press NO to print All items.", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "More than one Item was selected")
                 If printselect = 2 Then Exit Sub
                 If Not printselect = 6 Then printselect = 0
+            Else
+                printselect = 0
             End If
 
             ' Here stockall comes straight from the dialog: 6 prints all parts and 7 prints only
@@ -365,6 +371,8 @@ GetitErr:
             If printselect = 2 Then Exit Sub
             If Not printselect = 6 Then printselect = 0
 
+        Else
+            printselect = 0
         End If
         If priceform.nonStockCk.Checked = True Then
 
@@ -395,6 +403,8 @@ GetitErr:
             printselect = MsgBox("Press YES to print Selected Items Only" & vbCr & "Press NO to print All items.", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "More than one Item was selected")
             If printselect = 2 Then Exit Sub
             If Not printselect = 6 Then printselect = 0
+        Else
+            printselect = 0
         End If
         If priceform.nonStockCk.Checked = True Then
             stockall = 6
