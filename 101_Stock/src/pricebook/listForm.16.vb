@@ -122,6 +122,8 @@ Partial Public Class listForm
 
             End If
 
+        Else
+            printselect = 0
         End If
 
         ' Uses the same 6/7 codes that the Yes/No answers give in diffBut and deadBut, so the
@@ -164,6 +166,8 @@ Partial Public Class listForm
 
             End If
 
+        Else
+            printselect = 0
         End If
 
         ' Same Yes/No/Cancel style. Yes (6) means all items and No (7) means only stock held
@@ -350,6 +354,8 @@ Partial Public Class listForm
 
             End If
 
+        Else
+            printselect = 0
         End If
 
         stockall = MsgBox("Press YES to print all parts" & Chr(13) & "Press NO to print only if tagged as 'Stock Held Item'.", MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.DefaultButton1 + MsgBoxStyle.Question + MsgBoxStyle.OkCancel, " PRINT LIST ")
