@@ -189,7 +189,7 @@ Whoahere:
                 If listall.Items.Item(J - 1).Selected = True Then
                     PrintstkvalLine(e, HV, J, 0)
                     ' J is advanced before the jump for the same reason as in printlist.
-                    If HV > 1050 Then J = J + 1 : pageNum = pageNum + 1 : GoTo Draw
+                    If HV > 1050 AndAlso SelectedAfter(J) Then J = J + 1 : pageNum = pageNum + 1 : GoTo Draw
                 End If
                 J = J + 1
             Loop
@@ -320,7 +320,7 @@ Whoahere:
                 If listall.Items.Item(J - 1).Selected = True Then
                     PrintnoteLine(e, HV, J)
                     ' J is advanced before the jump because the increment below is skipped.
-                    If HV > 1050 Then J = J + 1 : pageNum = pageNum + 1 : GoTo Draw
+                    If HV > 1050 AndAlso SelectedAfter(J) Then J = J + 1 : pageNum = pageNum + 1 : GoTo Draw
                 End If
                 J = J + 1
             Loop
