@@ -46,7 +46,7 @@ Partial Public Class listForm
                     PrintTotValueLine(e, YP, J, 0)
                     ' The GoTo skips the J += 1 below, so J is advanced here and the next page
                     ' starts after this item.
-                    If YP > 1050 Then J = J + 1 : pageNum += 1 : GoTo nextpage
+                    If YP > 1050 AndAlso SelectedAfter(J) Then J = J + 1 : pageNum += 1 : GoTo nextpage
                 End If
                 J += 1
             Loop
@@ -157,7 +157,7 @@ handler:
             Do Until J > temparayENDI
                 If Me.Listall.Items.Item(J - 1).Selected = True Then
                     PrintStkDiffLine(e, YP, J, 0, 0)
-                    If YP > 1050 Then J = J + 1 : pageNum += 1 : GoTo nextpage
+                    If YP > 1050 AndAlso SelectedAfter(J) Then J = J + 1 : pageNum += 1 : GoTo nextpage
                 End If
                 J += 1
             Loop
