@@ -292,7 +292,7 @@ L1:
                         ' rowY is passed ByRef and only grows when the line is actually printed.
                         deadsalspartsLine(e, rowY, priceModule.J, monthIdx)
                     End If
-                    If rowY > 1050 Then
+                    If rowY > 1050 AndAlso SelectedAfter(priceModule.J) Then
                         ' The GoTo skips the loop's own increment, so J is advanced here and the
                         ' next page resumes at the following part.
                         priceModule.J = priceModule.J + 1
