@@ -163,7 +163,7 @@ Partial Public Class listForm
                     PrintsalspartsLine(e, b, J, H)
                     ' J is advanced before leaving so the next page resumes after the row just
                     ' printed rather than repeating it.
-                    If b > 1050 Then
+                    If b > 1050 AndAlso SelectedAfter(J) Then
                         J = J + 1
                         pageNum = pageNum + 1
                         GoTo L0
