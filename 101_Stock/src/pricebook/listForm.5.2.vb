@@ -74,7 +74,7 @@ Partial Public Class listForm
                     PrintMarkupLine(e, R, J)
                     ' Each item uses 40 units (12+12+14+2), so with rows starting at 105 a full
                     ' page holds 24 items before R passes 1050.
-                    If R > 1050 Then
+                    If R > 1050 AndAlso SelectedAfter(J) Then
                         ' The loop's own increment is skipped by the jump, so J moves on here or
                         ' the next page would reprint this item.
                         J = J + 1
@@ -330,7 +330,7 @@ errorhand:
                     PrintorderLine(e, R, J, 0)
                     ' Each order item uses 28 units (12+14+2), so a page holds 34 items before R
                     ' passes 1050.
-                    If R > 1050 Then
+                    If R > 1050 AndAlso SelectedAfter(J) Then
                         J = J + 1
                         pageNum = pageNum + 1
                         GoTo NextPage22
