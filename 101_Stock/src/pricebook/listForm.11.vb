@@ -110,7 +110,7 @@ Partial Public Class listForm
                     If Val(parttemp0(J).NoPrint0) <> 1 Then
                         PrintretailLine(e, T, J, stkShow)
                         'print part details
-                        If T > 1050 And J < temparayENDI Then
+                        If T > 1050 AndAlso SelectedAfter(J) Then
                             J = J + 1
                             pageNum = pageNum + 1
                             GoTo L18
