@@ -354,7 +354,7 @@ L0:
         Printing.PrintText(e, priceModule.cy & Format(priceModule.negtot, "0.00"), 590, rowY, False)
         Printing.PrintText(e, priceModule.cy & Format(priceModule.postot, "0.00"), 515, rowY, False)
         Printing.PrintText(e, priceModule.cy & Format(priceModule.postot - priceModule.negtot, "0.00"), 660, rowY, False)
-        Printing.PrintText(e, priceModule.cy & Format(priceModule.Gtot, "0.00"), 750, rowY, False)
+        Printing.PrintText(e, priceModule.cy & Format(priceModule.Gtot, "0.00"), 725, rowY, False)
         Printing.PDrawWidth = 0.25F
         Exit Sub
 L1:
