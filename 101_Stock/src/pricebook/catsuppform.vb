@@ -234,7 +234,7 @@ newlook:
         listcats.Focus()
     End Sub
     Private Sub allBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles allBut.Click
-        listindex = listcats.FocusedItem.Index
+        If listcats.FocusedItem IsNot Nothing Then listindex = listcats.FocusedItem.Index
         If catlistType = 0 Then
             ' -1 marks all suppliers. In category mode, catnum is left unchanged.
             custnum = -1
