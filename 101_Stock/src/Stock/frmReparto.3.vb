@@ -90,10 +90,10 @@ Partial Public Class frmReparto
         End If
 
         ' These steps run even when the user answers No or nothing was selected. Linea_2 is
-        ' lowered by one in every case.
+        ' lowered by one whenever it is above zero.
         Limpiar_DgDetalle()
         Limpiar_DgVenta()
-        Linea_2 = Linea_2 - 1
+        If Linea_2 > 0 Then Linea_2 = Linea_2 - 1
     End Sub
     ''' <summary>
     ''' Removes the selected sale and all its details. If no sales remain afterwards, it offers to
