@@ -404,7 +404,7 @@ Partial Public Class frmReparto
         c1.Width = 100
         grd_ts.GridColumnStyles.Add(c1)
         c1 = New DataGridTextBoxColumn
-        c1.MappingName = "Descripción"
+        c1.MappingName = "Descripcion"
         c1.HeaderText = "Observación"
         c1.Width = 100
         grd_ts.GridColumnStyles.Add(c1)
@@ -492,7 +492,7 @@ Partial Public Class frmReparto
             CODVENTA = TextBox7.Tag
             FechaFormato = sentFuncion.Descripcion_Tabla("FECHAVENTA", "VENTAS", "CODVENTA", TextBox7.Tag, Principal.EmpCodigo)
             FECHAVENTA = Format(FechaFormato, "dd/MM/yyyy")
-            CLIENTE = sentFuncion.Descripcion_Tabla("CODCLIENTE", "VENTAS", "NUMVENTA", texto, Principal.EmpCodigo)
+            CLIENTE = sentFuncion.Descripcion_Tabla("CODCLIENTE", "VENTAS", "CODVENTA", TextBox7.Tag, Principal.EmpCodigo)
             NOMBRE = sentFuncion.Descripcion_Tabla("NOMBRE", "CLIENTES", "CODCLIENTE", CLIENTE, Principal.EmpCodigo)
             APELLIDO = sentFuncion.Descripcion_Tabla("APELLIDO", "CLIENTES", "CODCLIENTE", CLIENTE, Principal.EmpCodigo)
             CLIENTE = NOMBRE & " " & APELLIDO
