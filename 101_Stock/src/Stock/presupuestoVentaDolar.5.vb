@@ -417,13 +417,17 @@ Partial Public Class PresupuestoVentaDolar
                                 TextBox4.Text = numero
                             End If
                         End While
-                    Catch
+                    Catch ex As Exception
                         If cmdGrabar.Text = "&Grabar" Then TextBox4.Text = ""
+                        Mensaje(ex.Message)
+                        Exit Sub
                     Finally
                         dr.Close()
                     End Try
-                Catch
+                Catch ex As Exception
                     If cmdGrabar.Text = "&Grabar" Then TextBox4.Text = ""
+                    Mensaje(ex.Message)
+                    Exit Sub
                 End Try
                 If TextBox4.Text = "" Then
                     Mensaje("Este comprobante no tiene un rango de numero asignado")
@@ -519,7 +523,7 @@ Partial Public Class PresupuestoVentaDolar
                     Dim comprobanteNeto As Integer = 0
                     comprobanteNeto = CInt(sentFuncion.Descripcion_Tabla("TIPOVENTANETA", "PRESUPUESTOVENTAS", "codpresupuesto", resultado, EmpCodigo, True))
 
-                    If CodPresupu <> 0 And comprobanteNeto = 0 Then
+                    If resultado <> 0 And comprobanteNeto = 1 Then
                         Mensaje("Esta Presupuesto es de tipo precio neto")
                         TextBox4.Text = ""
                         TextBox4.Focus()
