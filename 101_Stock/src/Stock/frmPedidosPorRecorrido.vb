@@ -33,7 +33,7 @@ Partial Public Class frmPedidosPorRecorrido
         ' Only the first ten characters of the default date string are kept as the date part. The
         ' time part comes from the matching hour picker.
         _desde = dtpDesdeFecha.Value.ToString.Substring(0, 10) & " " & dtpDesdeHora.Value.ToShortTimeString
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToShortTimeString
+        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
 
         lblCantidad.Text = ""
         lblTotal.Text = ""
@@ -124,8 +124,8 @@ Partial Public Class frmPedidosPorRecorrido
 
     ''' <summary>
     ''' Each picker handler rebuilds only its own end of the range, joining the date picker's date
-    ''' with the hour picker's time. ToShortTimeString drops seconds, so a "hasta" of 14:37:59
-    ''' becomes 14:37. A row at 14:37:30 then falls outside the inclusive BETWEEN.
+    ''' with the hour picker's time. Seconds are dropped, so a "desde" of 14:37:59 becomes 14:37,
+    ''' and a "hasta" of 14:37 runs to 14:37:59.997 so the rows of its last minute stay in.
     ''' </summary>
     Private Sub dtpDesdeFecha_ValueChanged(sender As Object, e As EventArgs) Handles dtpDesdeFecha.ValueChanged
         _desde = dtpDesdeFecha.Value.ToString.Substring(0, 10) & " " & dtpDesdeHora.Value.ToShortTimeString()
@@ -138,12 +138,12 @@ Partial Public Class frmPedidosPorRecorrido
     End Sub
 
     Private Sub dtpHastaFecha_ValueChanged(sender As Object, e As EventArgs) Handles dtpHastaFecha.ValueChanged
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToShortTimeString()
+        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
         ActualizarInformacion()
     End Sub
 
     Private Sub dtpHastaHora_ValueChanged(sender As Object, e As EventArgs) Handles dtpHastaHora.ValueChanged
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToShortTimeString()
+        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
         ActualizarInformacion()
     End Sub
 
