@@ -39,11 +39,11 @@ Partial Public Class frmVentasPorEnvio
         dtpHastaFecha.Value = Date.Now
         dtpHastaHora.Value = Date.Now
 
-        ' Built as date plus short time, for example "25/03/2024 00:00" and "25/03/2024 14:05".
-        ' Seconds are dropped. SQL Server must be able to CAST this text to DATETIME in the same
+        ' Built as date plus short time, for example "25/03/2024 00:00" and "25/03/2024 14:05:59.997",
+        ' the end of the last minute. SQL Server must be able to CAST this text to DATETIME in the same
         ' date order.
         _desde = dtpDesdeFecha.Value.ToString.Substring(0, 10) & " " & dtpDesdeHora.Value.ToShortTimeString
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToShortTimeString
+        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
 
         lblCantidad.Text = ""
         lblTotal.Text = ""
@@ -106,8 +106,8 @@ Partial Public Class frmVentasPorEnvio
         End If
 
 
-        lblCantidad.Text = funcion.Ponerpuntos(funcion.ExecuteScalar(qc))
-        lblTotal.Text = funcion.Ponerpuntos(funcion.ExecuteScalar(qm))
+        lblCantidad.Text = funcion.Ponerpuntos(funcion.ExecuteScalar("select sum(Cantidad) from (" & qc & ") t"))
+        lblTotal.Text = funcion.Ponerpuntos(funcion.ExecuteScalar("select sum(Total) from (" & qm & ") t"))
     End Sub
 
     Private Sub btnLimpiar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLimpiar.Click
@@ -127,12 +127,12 @@ Partial Public Class frmVentasPorEnvio
     Private Sub dtpHastaFecha_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles dtpHastaFecha.ValueChanged
 
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToShortTimeString
+        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
         ActualizarInformacion()
     End Sub
 
     Private Sub dtpHastaHora_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpHastaHora.ValueChanged
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToShortTimeString
+        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
         ActualizarInformacion()
     End Sub
 
