@@ -126,6 +126,7 @@ Partial Public Class frmPedidosPorEnvio
             Dim numVendedor As String = Val(txtVendedor.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
             lblVendedor.Text = funcion.ExecuteScalar("select rtrim(isnull(DESVENDEDOR, '')) from VENDEDOR where NUMVENDEDOR = " & numVendedor & " ")
             lblVendedor.Tag = funcion.ExecuteScalar("select CODVENDEDOR from VENDEDOR where NUMVENDEDOR = " & numVendedor & " ")
+            If String.IsNullOrEmpty(Convert.ToString(lblVendedor.Tag)) Then lblVendedor.Tag = "NULL"
         End If
         ActualizarInformacion()
     End Sub
@@ -142,6 +143,7 @@ Partial Public Class frmPedidosPorEnvio
             Dim numCliente As String = Val(txtCliente.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
             lblCliente.Text = funcion.ExecuteScalar("select rtrim(isnull(APELLIDO, '')) from CLIENTES where NUMCLIENTE = " & numCliente & " ")
             lblCliente.Tag = funcion.ExecuteScalar("select CODCLIENTE from CLIENTES where NUMCLIENTE = " & numCliente & " ")
+            If String.IsNullOrEmpty(Convert.ToString(lblCliente.Tag)) Then lblCliente.Tag = "NULL"
         End If
         ActualizarInformacion()
     End Sub
