@@ -148,6 +148,7 @@ Partial Public Class frmVentasPorEnvio
         Else
             lblVendedor.Text = funcion.ExecuteScalar("select rtrim(isnull(DESVENDEDOR, '')) from VENDEDOR where NUMVENDEDOR = " & Val(txtVendedor.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " ")
             lblVendedor.Tag = funcion.ExecuteScalar("select CODVENDEDOR from VENDEDOR where NUMVENDEDOR = " & Val(txtVendedor.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " ")
+            If String.IsNullOrEmpty(Convert.ToString(lblVendedor.Tag)) Then lblVendedor.Tag = "NULL"
         End If
         ActualizarInformacion()
     End Sub
@@ -159,6 +160,7 @@ Partial Public Class frmVentasPorEnvio
         Else
             lblCliente.Text = funcion.ExecuteScalar("select rtrim(isnull(APELLIDO, '')) from CLIENTES where NUMCLIENTE = " & Val(txtCliente.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " ")
             lblCliente.Tag = funcion.ExecuteScalar("select CODCLIENTE from CLIENTES where NUMCLIENTE = " & Val(txtCliente.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " ")
+            If String.IsNullOrEmpty(Convert.ToString(lblCliente.Tag)) Then lblCliente.Tag = "NULL"
         End If
         ActualizarInformacion()
     End Sub
