@@ -166,6 +166,7 @@ Partial Public Class frmPedidosPorRecorrido
 
             lblVendedor.Tag = funcion.ExecuteScalar("select CODVENDEDOR from " &
                     "VENDEDOR where NUMVENDEDOR = " & numVendedor & " ")
+            If String.IsNullOrEmpty(Convert.ToString(lblVendedor.Tag)) Then lblVendedor.Tag = "NULL"
         End If
         ActualizarInformacion()
     End Sub
@@ -185,6 +186,7 @@ Partial Public Class frmPedidosPorRecorrido
                     "CLIENTES where NUMCLIENTE = " & numCliente & " ")
             lblCliente.Tag = funcion.ExecuteScalar("select CODCLIENTE from " &
                     "CLIENTES where NUMCLIENTE = " & numCliente & " ")
+            If String.IsNullOrEmpty(Convert.ToString(lblCliente.Tag)) Then lblCliente.Tag = "NULL"
         End If
         ActualizarInformacion()
     End Sub
