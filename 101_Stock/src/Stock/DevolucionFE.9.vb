@@ -191,9 +191,9 @@ Partial Public Class DevolucionFE
         If keyAscii = 42 Then
             Buscar_Tabla("SUCURSAL_COB", "DESSUCURSALCOB", "CODSUCURSALCOB", "NUMSUCURSALCOB", "Buscar Sucursal Rendicion")
             If Campo_clave_tablas <> "0" Then
-                TextBox3.Tag = Campo_clave_tablas
-                TextBox3.Text = Campo_numero_tablas
-                Label20.Text = Campo_descripcion_tablas
+                txtSucursalCob.Tag = Campo_clave_tablas
+                txtSucursalCob.Text = Campo_numero_tablas
+                lblSucursalCob.Text = Campo_descripcion_tablas
             End If
             e.Handled = True
         End If
