@@ -413,7 +413,7 @@ Partial Public Class CompraCOPIAFennobex
             If Fecha3.Text = "  /  /    " Then
                 Principal.Mensaje("Debe ingresar fecha de vencimiento", WinPopup1)
                 Fecha3.Focus()
-            ElseIf IsDate(Fecha1.FechaCadena) = False Then
+            ElseIf IsDate(Fecha3.FechaCadena) = False Then
                 Fecha3.Focus()
             Else
                 If Fecha3.FechaDate < Now.ToShortDateString Then
