@@ -694,6 +694,8 @@ Partial Public Class ventasydevoluciones
                 Label1.Text = descripcion
             Else
                 txthastavendedor.Text = ""
+                txthastavendedor.Tag = 0
+                Label1.Text = ""
             End If
         Catch ex As Exception
         End Try
@@ -1102,7 +1104,7 @@ Partial Public Class ventasydevoluciones
         k = Asc(e.KeyChar)
         Cadena_T = "/0123456789" & Chr(8) & Chr(13) & " " & Chr(42)
         If InStr(Cadena_T, Chr(k), vbTextCompare) = 0 Then k = 0
-        If k <> 8 And (txtfechahasta.Text.Length = 2 Or txtfechahasta.Text.Length = 5) And e.KeyChar <> "/" Then
+        If k <> 8 And k <> 0 And k <> 13 And (txtfechahasta.Text.Length = 2 Or txtfechahasta.Text.Length = 5) And e.KeyChar <> "/" Then
             txtfechahasta.AppendText("/")
         End If
         If k = 13 Then
