@@ -137,7 +137,7 @@ Partial Public Class Ventas
 
                         For cuota = 1 To cantidadCuotas
                             'Sentencia para recuperar la fecha de vencimiento de la cuota
-                            fecha = fecha.AddDays(dias_vencimiento)
+                            If cuota > 1 Then fecha = fecha.AddDays(dias_vencimiento)
 
                             'Sentencia para recuperar el saldo de la factura
                             acumulador_saldo = acumulador_saldo + resto_cuota
