@@ -51,7 +51,7 @@ Partial Public Class Ventas
 
 
                         For iCuotaActual = 1 To iNumeroCuotas
-                            fecha = fecha.AddDays(iDiasVencimiento)
+                            If iCuotaActual > 1 Then fecha = fecha.AddDays(iDiasVencimiento)
                             dImporteAcumulado = dImporteAcumulado + dImporteCuota
                             If iCuotaActual = iNumeroCuotas Then
                                 With dImporteAcumulado
