@@ -306,7 +306,7 @@ Partial Public Class VentasPunto
                         sumaCuotas = Math.Round((totalFactura / numeroCuotas), validaDecimal) 'Obtiene el valor de las cuotas
 
                         For contador = 1 To numeroCuotas 'Genera los registros de cuota
-                            fecha = fecha.AddDays(DiasVencimiento)
+                            If contador > 1 Then fecha = fecha.AddDays(DiasVencimiento)
                             MontoCuota = MontoCuota + sumaCuotas
                             If contador = numeroCuotas Then
                                 Select Case MontoCuota
