@@ -59,10 +59,9 @@ Partial Public Class VentasDistribuidora
                         llaveImporteCuota = Math.Round(llaveImporteTotal / llaveCantidadCuota, llaveCantidadDecimal)
 
                         For llaveNumeroCuota = 1 To llaveCantidadCuota
-                            ' The date moves forward before each insert, so the first due date is
-                            ' PrimerVencimiento plus DiasVencimiento, not PrimerVencimiento
-                            ' itself. Later instalments follow at the same interval.
-                            fecha = fecha.AddDays(llaveCantidadDias)
+                            ' The date moves forward before each insert after the first, so the first due date is
+                            ' PrimerVencimiento itself. Later instalments follow at the same interval.
+                            If llaveNumeroCuota > 1 Then fecha = fecha.AddDays(llaveCantidadDias)
                             acumuladorSaldo += llaveImporteCuota
 
                             'Diferencia de Peso
