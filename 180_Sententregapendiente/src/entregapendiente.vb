@@ -758,7 +758,7 @@ Public Class entregapendiente
                         For canti = 1 To canto
                             Dim canti2 As Integer
 
-                            fecha = fecha.AddDays(intVencimiento)
+                            If canti > 1 Then fecha = fecha.AddDays(intVencimiento)
                             decAcumulador = decAcumulador + decCuota
                             'Controla si la suma de las cuotas es diferente de la 
                             'factura total, le suma o resta la diferencia en la última cuota.
