@@ -47,7 +47,7 @@ Partial Public Class Form1
                         importecuota = totalFactura / cantcuotas
                         importecuota = Math.Round(importecuota, cantDecimales)
                         For cuota = 1 To cantcuotas
-                            fecha = fecha.AddDays(cantDias)
+                            If cuota > 1 Then fecha = fecha.AddDays(cantDias)
                             sumacuota = sumacuota + importecuota
                             If cuota = cantcuotas Then
                                 Select Case sumacuota
