@@ -898,7 +898,7 @@ Public Class PresupuestoVenta
                         importeCuota = (totalVta / numcuotas)
                         importeCuota = Math.Round(importeCuota, decimales)
                         For contador = 1 To numcuotas
-                            fecha = fecha.AddDays(dias)
+                            If contador > 1 Then fecha = fecha.AddDays(dias)
                             'Sumar el importecuota al totCuota para comparar con el totalVta
                             totCuota = totCuota + importeCuota
                             If contador = numcuotas Then 'si es la ultima vuelta, se compara el total de cuotas con el total de vta
