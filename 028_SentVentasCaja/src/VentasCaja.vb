@@ -1952,7 +1952,7 @@ Public Class VentasCaja
                         importeCuota = Round(totaliva / cuotas, Decimales)
 
                         For Linea = 1 To cuotas
-                            fecha = fecha.AddDays(diasVcto)
+                            If Linea > 1 Then fecha = fecha.AddDays(diasVcto)
                             Sumatoria += importeCuota
                             If Linea = cuotas Then
                                 Select Case Sumatoria
