@@ -345,8 +345,10 @@ Partial Public Class TransferenciasBalanceado
                     End If
                 Else
                     sql = ""
-                    sql = " UPDATE PRODUCCIONPOLLO SET COSTOACTUAL = COSTOACTUAL + " & gc & " WHERE CODPRODUCCION = " & CodProduccion & vbCrLf & _
-                    "  UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE + " & gc & " WHERE CODPRODUCTO = " & CODPOLLITO & " AND CODSUCLOTE IS NULL AND CODSUCURSAL = " & SucursalDestino
+                    sql = " UPDATE PRODUCCIONPOLLO SET COSTOACTUAL = COSTOACTUAL + " & gc & " WHERE CODPRODUCCION = " & CodProduccion & vbCrLf
+                    If cantActParaCosto > 0 Then
+                        sql += "  UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE + " & gc & " WHERE CODPRODUCTO = " & CODPOLLITO & " AND CODSUCLOTE IS NULL AND CODSUCURSAL = " & SucursalDestino
+                    End If
                 End If
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
