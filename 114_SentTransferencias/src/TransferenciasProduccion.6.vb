@@ -225,11 +225,11 @@ Partial Public Class TransferenciasProduccion
                         Ii = Ii + 1
                         Cantidad = Cantidad + CDec(detalles.Rows(i).Item("Cantidad"))
                         Costom = Costom + CDec(detalles.Rows(i).Item("CostoPromedio"))
+                        CostoT = CostoT + CDec(detalles.Rows(i).Item("Cantidad")) * CDec(detalles.Rows(i).Item("CostoPromedio"))
                     End If
                 Next
                 ' Costom is a sum of row costs, not an average. Costs 2 and 3 with quantities 4
-                ' and 6 give Costom 5, Cantidad 10 and CostoT 50.
-                CostoT = Costom * Cantidad
+                ' and 6 give Costom 5, Cantidad 10 and CostoT 26, the sum of quantity times cost per row.
                 sCostoT = Math.Round(CostoT, 5).ToString
                 sCostoT = sCostoT.Replace(".", "")
                 sCostoT = sCostoT.Replace(",", ".")
