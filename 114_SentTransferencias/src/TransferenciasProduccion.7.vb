@@ -438,6 +438,7 @@ Partial Public Class TransferenciasProduccion
 
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                CODTICKETBAL = 0
                 Try
                     myTrans.Rollback("insertarBascula")
                 Catch ex2 As SqlException
