@@ -176,7 +176,7 @@ Public Class OrdenPreparacion
                         "      set @NUMEROCOMPROBANTE1 = rtrim(@NUMORDEN)  " & vbCrLf & _
                         "		select @EXISTE= isnull(max(CODORPREPARACION),0) from ORDENPREPARACION  " & vbCrLf & _
                         "       where NUMORPREPARACION = @NUMEROCOMPROBANTE1 " & vbCrLf & _
-                        "       and CODSUCURSAL = 7 " & vbCrLf & _
+                        "       and CODSUCURSAL = " & SucCodigo & " " & vbCrLf & _
                         "		if @EXISTE = 0  " & vbCrLf & _
                         "			begin " & vbCrLf & _
                         "				set @NUMEROCOMPROBANTE = @NUMEROCOMPROBANTE1  " & vbCrLf & _
