@@ -401,6 +401,29 @@ Public Class TablasTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Colores: a code in use typed for a new colour is refused; after Cancelar, a modification of
+    ''' the shown colour is saved.
+    ''' </summary>
+    <Fact>
+    Public Sub Colores_TrasRechazarUnCodigoYCancelar_GrabaLaModificacion()
+        Valor("INSERT INTO COLOR (NUMCOLOR, CODEMPRESA, DESCOLOR) VALUES ('D1', 1, 'COLOR D1')")
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim p = CType(Sesion.Pulsar("PRODUCTO4ToolStripMenuItem"), frmColor)
+            p.cmdNuevo.PerformClick()
+            Escribir(p.TextBox1, "D1", p.TextBox2)
+            Assert.Equal("", p.TextBox1.Text)
+            p.cmdCancelar.PerformClick()
+            Dim codigo = p.TextBox1.Text.Trim
+            p.cmdModificar.PerformClick()
+            p.TextBox2.Text = "MODIFICADO"
+            p.cmdGrabar.PerformClick()
+            Assert.Equal("MODIFICADO", Valor("SELECT RTRIM(DESCOLOR) FROM COLOR WHERE NUMCOLOR = '" & codigo & "' AND CODEMPRESA = 1"))
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
     ''' <summary>Colores > Reporte: the colours' range screen lists those between Desde and Hasta.</summary>
     <Fact>
     Public Sub Colores_ElRangoListaLosColoresEntreDesdeYHasta()
