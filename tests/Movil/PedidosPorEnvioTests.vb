@@ -39,4 +39,37 @@ Public Class PedidosPorEnvioTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The count and total add up the orders of every order date, not those of the first. The orders
+    ''' are taken out again, so that the other test counts its own.
+    ''' </summary>
+    <Fact>
+    Public Sub Mostrar_SumaLosPedidosDeCadaFecha()
+        Using cnn As New SqlConnection(servidor.ConnectionString)
+            cnn.Open()
+            Dim cmd As New SqlCommand("INSERT INTO VENDEDOR (CODVENDEDOR, CODEMPRESA, NUMVENDEDOR, DESVENDEDOR) VALUES (9402, 1, '9402', 'RUTA'); " &
+                "INSERT INTO PRESUPUESTOVENTAS (CODPRESUPUESTO, CODEMPRESA, CODCLIENTE, CODVENDEDOR, FECHAPRESUPUESTO, FECHAENVIO, FECGRA, GPS_LATITUD, TOTALEXENTA, TOTALGRAVADA, TOTALIVA, TOTALDESCUENTO) " &
+                "VALUES (9402, 1, 1, 9402, @ayer, @hoy, @hoy, '-25.28', 0, 1000, 100, 0), (9403, 1, 1, 9402, @hoy, @hoy, @hoy, '-25.28', 0, 2000, 200, 0)", cnn)
+            cmd.Parameters.AddWithValue("@hoy", Date.Today)
+            cmd.Parameters.AddWithValue("@ayer", Date.Today.AddDays(-1))
+            cmd.ExecuteNonQuery()
+        End Using
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim f = CType(Sesion.Pulsar("PedidosPorEnvíoToolStripMenuItem"), frmPedidosPorEnvio)
+            f.txtVendedor.Focus()
+            f.txtVendedor.Text = "9402"
+            f.txtCliente.Focus()
+            Application.DoEvents()
+            Assert.Equal("2", f.lblCantidad.Text)
+            Assert.Equal("3.300", f.lblTotal.Text)
+            Principal.MDI.Dispose()
+        End Using
+        Using cnn As New SqlConnection(servidor.ConnectionString)
+            cnn.Open()
+            Dim cmd As New SqlCommand("DELETE FROM PRESUPUESTOVENTAS WHERE CODVENDEDOR = 9402", cnn)
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
 End Class
