@@ -607,7 +607,7 @@ Partial Public Class Cobro
         Else
             ' A '/' is appended before the key at lengths 2 and 5, giving the dd/mm/yyyy shape.
             ' Typing 0, 1, 5 gives "01/5". Backspace is excluded so deleting never adds a slash.
-            If keyAscii <> 8 And (TextBox28.Text.Length = 2 Or TextBox28.Text.Length = 5) Then
+            If keyAscii >= 48 And keyAscii <= 57 And (TextBox28.Text.Length = 2 Or TextBox28.Text.Length = 5) Then
                 TextBox28.AppendText("/")
             End If
             If keyAscii = 13 Then
