@@ -711,7 +711,7 @@ Partial Public Class CobroClienteAnular
             ' A slash is added when the text is 2 or 5 characters long, before the typed character
             ' lands. Typing 1, 2, 0, 5, 2, 0, 2, 4 therefore gives 12/05/2024. Backspace is
             ' excluded so deleting never adds a slash.
-            If KeyAscii <> 8 And (TextBox30.Text.Length = 2 Or TextBox30.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox30.Text.Length = 2 Or TextBox30.Text.Length = 5) Then
 
                 TextBox30.AppendText("/")
 
