@@ -140,7 +140,7 @@ Partial Public Class CobroClienteAnular
         If InStr(y, Chr(Tecla)) = 0 Then
             Tecla = 0
         Else
-            If Tecla <> 8 Then
+            If Tecla >= 48 And Tecla <= 57 Then
                 If TextBox9.Text.Length = 2 Or TextBox9.Text.Length = 5 Then TextBox9.AppendText("/")
             End If
         End If
