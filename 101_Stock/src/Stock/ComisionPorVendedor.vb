@@ -336,7 +336,7 @@ Partial Public Class ComisionPorVendedor
 		If InStr(Legales, Chr(tecla)) = 0 Then
 			tecla = 0
 		Else
-			If tecla <> Keys.Back And (Fecha1.Text.Length = 2 Or Fecha1.Text.Length = 5) Then
+			If tecla >= 48 And tecla <= 57 And (Fecha1.Text.Length = 2 Or Fecha1.Text.Length = 5) Then
 				Fecha1.AppendText("/")
 			End If
 			If tecla = 13 Then Fecha2.Focus()
@@ -355,7 +355,7 @@ Partial Public Class ComisionPorVendedor
 		If InStr(Legales, Chr(tecla)) = 0 Then
 			tecla = 0
 		Else
-			If tecla <> Keys.Back And (Fecha2.Text.Length = 2 Or Fecha2.Text.Length = 5) Then
+			If tecla >= 48 And tecla <= 57 And (Fecha2.Text.Length = 2 Or Fecha2.Text.Length = 5) Then
 				Fecha2.AppendText("/")
 			End If
 			If tecla = 13 Then cmdMostrar.Focus()
