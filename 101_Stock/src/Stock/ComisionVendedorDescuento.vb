@@ -437,7 +437,7 @@ Partial Public Class ComisionVendedorDescuento
         Else
             ' KeyPress runs before the typed character is inserted, so the slash goes in ahead of
             ' it. For example, typing 0 after "12" gives "12/0".
-            If keyAscii <> CShort(Keys.Back) And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
+            If keyAscii >= 48 And keyAscii <= 57 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
                 TextBox2.AppendText("/")
             End If
             If keyAscii = 13 Then TextBox13.Focus()
@@ -460,7 +460,7 @@ Partial Public Class ComisionVendedorDescuento
         If InStr(Caracteres_Buscados, Chr(keyAscii), CompareMethod.Text) = 0 Then
             keyAscii = 0
         Else
-            If keyAscii <> CShort(Keys.Back) And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
+            If keyAscii >= 48 And keyAscii <= 57 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
                 TextBox13.AppendText("/")
             End If
             If keyAscii = 13 Then TextBox3.Focus()
