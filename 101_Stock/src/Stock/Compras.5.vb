@@ -129,7 +129,7 @@ Partial Public Class Compras
             ' A slash is appended before the typed character is inserted, once the text reaches 2
             ' or 5 characters. Typing "0" after "12" gives "12/0". Backspace is excluded so
             ' deleting never adds a slash.
-            If (tecla <> 8 And (TextBox28.Text.Length = 2 Or TextBox28.Text.Length = 5)) Then
+            If (tecla >= 48 And tecla <= 57 And (TextBox28.Text.Length = 2 Or TextBox28.Text.Length = 5)) Then
                 TextBox28.AppendText("/")
             End If
             If tecla = 13 Then
