@@ -437,7 +437,7 @@ Partial Public Class ComprasFormaPago
             ' KeyPress runs before the character is inserted, so the slash goes in ahead of the
             ' third and sixth keystrokes. For example, "12" plus "0" becomes "12/0". Backspace is
             ' exempt so deleting does not add slashes back.
-            If Not KeyAscii = 8 And (TextBox28.Text.Length = 2 Or TextBox28.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox28.Text.Length = 2 Or TextBox28.Text.Length = 5) Then
                 TextBox28.AppendText("/")
             End If
 
