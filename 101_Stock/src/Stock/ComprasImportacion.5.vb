@@ -184,7 +184,7 @@ Partial Public Class ComprasImportacion
 
     Private Sub TextBox5_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox5.KeyPress
         Dim AsciiKey As Short = Asc(e.KeyChar)
-        If AsciiKey <> 8 Then
+        If AsciiKey >= 48 And AsciiKey <= 57 Then
             If (TextBox5.Text.Length = 2) Or (TextBox5.Text.Length = 5) Then
                 TextBox5.AppendText("/")
             End If
