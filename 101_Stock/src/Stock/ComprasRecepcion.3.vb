@@ -315,7 +315,7 @@ Partial Public Class ComprasRecepcion
         If InStr(CADENA, Chr(KeyAscii), CompareMethod.Text) = 0 Then
             KeyAscii = 0
         Else
-            If (Not KeyAscii = Keys.Back) And (Me.TextBox5.Text.Length = 2 Or Me.TextBox5.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (Me.TextBox5.Text.Length = 2 Or Me.TextBox5.Text.Length = 5) Then
                 Me.TextBox5.AppendText("/")
             End If
 
