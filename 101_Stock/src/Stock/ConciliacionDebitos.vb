@@ -457,7 +457,7 @@ Partial Public Class ConciliacionDebitos
             KeyAscii = 0
             TextBox3.Text = funFecha()
         End If
-        If Chr(KeyAscii) <> "/" And KeyAscii <> 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             ' The length is checked before the typed key is inserted, so a slash is added once two
             ' or five characters are already there. Typing 1, 2, 0, 3 gives 12/03, which builds
             ' the dd/MM/yyyy form that MaxLength 10 allows.
@@ -486,7 +486,7 @@ Partial Public Class ConciliacionDebitos
             KeyAscii = 0
             TextBox4.Text = funFecha()
         End If
-        If Chr(KeyAscii) <> "/" And KeyAscii <> 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             If TextBox4.Text.Trim.Length = 2 Or TextBox4.Text.Trim.Length = 5 Then
                 TextBox4.AppendText("/")
             End If
