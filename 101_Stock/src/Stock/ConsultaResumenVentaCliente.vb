@@ -386,7 +386,7 @@ Partial Public Class ConsultaResumenVentaCliente
             KeyAscii = 0
         Else
 
-            If Not (KeyAscii = 8) And (txtDesdeFecha.Text.Length = 2 Or txtDesdeFecha.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (txtDesdeFecha.Text.Length = 2 Or txtDesdeFecha.Text.Length = 5) Then
                 txtDesdeFecha.AppendText("/")
             End If
 
@@ -426,7 +426,7 @@ Partial Public Class ConsultaResumenVentaCliente
             KeyAscii = 0
         Else
 
-            If Not (KeyAscii = 8) And (txtHastaFecha.Text.Length = 2 Or txtHastaFecha.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (txtHastaFecha.Text.Length = 2 Or txtHastaFecha.Text.Length = 5) Then
                 txtHastaFecha.AppendText("/")
             End If
 
