@@ -653,7 +653,7 @@ Partial Public Class ControlCargaAjustes
             ' KeyPress runs before the character is inserted, so the slash goes in ahead of the
             ' third and sixth characters. Typing 2, 5, 1 gives "25/1". Backspace never adds a
             ' slash.
-            If KeyAscii <> 8 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
                 TextBox15.AppendText("/")
             End If
             If KeyAscii = 13 Then
@@ -682,7 +682,7 @@ Partial Public Class ControlCargaAjustes
         If InStr(Cadena, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
                 TextBox16.AppendText("/")
             End If
             If KeyAscii = 13 Then
