@@ -401,7 +401,7 @@ Partial Public Class ControlCargaOrdenTransferencia
             TextBox15.Text = Now.ToShortDateString
             KeyAscii = 0
         End If
-        If KeyAscii <> 8 And e.KeyChar <> "/" Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             ' KeyPress runs before the typed character is inserted, so the slash goes in ahead of
             ' it. Typing 1, 5, 0 gives "15/0", and "15/03" plus 2 gives "15/03/2". Backspace and a
             ' typed "/" never add one.
@@ -427,7 +427,7 @@ Partial Public Class ControlCargaOrdenTransferencia
         If KeyAscii = 13 Then
             TextBox13.Focus()
         End If
-        If KeyAscii <> 8 And e.KeyChar <> "/" Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             If TextBox16.Text.Trim.Length = 2 Or TextBox16.Text.Trim.Length = 5 Then
                 TextBox16.AppendText("/")
             End If
