@@ -375,7 +375,7 @@ Partial Public Class ControlCargaTransferencia
         If InStr(CStr(Y), Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
                 TextBox15.AppendText("/")
             End If
             If KeyAscii = Keys.Enter Then TextBox16.Focus()
@@ -396,7 +396,7 @@ Partial Public Class ControlCargaTransferencia
         If InStr(CStr(Y), Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
                 TextBox16.AppendText("/")
             End If
             If KeyAscii = Keys.Enter Then TextBox13.Focus()
