@@ -468,9 +468,9 @@ Partial Public Class ControlCargaTransferenciaCheckeada
         End If
         ' KeyPress fires before the typed character reaches the box, so at lengths 2 and 5 the
         ' slash goes in ahead of it. For example, "12" then "0" gives "12/0", and "12/03" then "2"
-        ' gives "12/03/2". Every keystroke except Backspace and "/" triggers it, including keys
-        ' swallowed below.
-        If key <> System.Windows.Forms.Keys.Back And e.KeyChar <> "/" And (TextBox15.Text.Trim.Length = 2 Or TextBox15.Text.Trim.Length = 5) Then
+        ' gives "12/03/2". Only a digit triggers it, so "/", Enter, space and "*" add
+        ' no slash.
+        If key >= 48 And key <= 57 And (TextBox15.Text.Trim.Length = 2 Or TextBox15.Text.Trim.Length = 5) Then
             TextBox15.AppendText("/")
         End If
         If key = 0 Then
@@ -493,7 +493,7 @@ Partial Public Class ControlCargaTransferenciaCheckeada
         End If
         ' Same auto-slash rule as the "desde" box. It runs before the "*" branch, which then
         ' replaces the whole text with today's date anyway.
-        If key <> System.Windows.Forms.Keys.Back And e.KeyChar <> "/" And (TextBox16.Text.Trim.Length = 2 Or TextBox16.Text.Trim.Length = 5) Then
+        If key >= 48 And key <= 57 And (TextBox16.Text.Trim.Length = 2 Or TextBox16.Text.Trim.Length = 5) Then
             TextBox16.AppendText("/")
         End If
         If key = 42 Then
