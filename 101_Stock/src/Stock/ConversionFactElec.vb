@@ -83,7 +83,7 @@ Partial Public Class ConversionFactElec
             ' A "/" is added after the day and the month, so typing eight digits yields
             ' dd/MM/yyyy. Only digits, "/", Backspace, Enter and "*" get through, and "*" fills in
             ' today's date.
-            If charKey <> 8 And (TxtDesde.Text.Length = 2 Or TxtDesde.Text.Length = 5) Then TxtDesde.AppendText("/")
+            If charKey >= 48 And charKey <= 57 And (TxtDesde.Text.Length = 2 Or TxtDesde.Text.Length = 5) Then TxtDesde.AppendText("/")
             If charKey = 13 Then
                 TxtHasta.Focus()
             End If
@@ -109,7 +109,7 @@ Partial Public Class ConversionFactElec
         If InStr("0123456789/" & vbBack & vbCr & "*", Chr(charKey), CompareMethod.Binary) = 0 Then
             charKey = 0
         Else
-            If charKey <> 8 And (TxtHasta.Text.Length = 2 Or TxtHasta.Text.Length = 5) Then TxtHasta.AppendText("/")
+            If charKey >= 48 And charKey <= 57 And (TxtHasta.Text.Length = 2 Or TxtHasta.Text.Length = 5) Then TxtHasta.AppendText("/")
             If charKey = 13 Then
                 txtDesdeCliente.Focus()
             End If
