@@ -32,7 +32,7 @@ Partial Public Class Debitos
         ' is inserted, so a slash follows the second and fifth characters. For example, typing 12
         ' then 3 gives "12/3", building an NN/NN/ layout.
         Dim cn As Short = Asc(e.KeyChar)
-        If cn <> 8 Then
+        If cn >= 48 And cn <= 57 Then
             If TextBox28.Text.Length = 2 Or TextBox28.Text.Length = 5 Then
                 TextBox28.AppendText("/")
             End If
