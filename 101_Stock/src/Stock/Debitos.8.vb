@@ -186,7 +186,7 @@ Partial Public Class Debitos
         ' it "12/" and the key itself follows, giving an NN/NN/NNNN pattern. Backspace is excluded
         ' so deleting over a separator does not put it straight back. AppendText adds the
         ' separator at the end, whatever the caret position.
-        If KeyAscii <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
             TextBox5.AppendText("/")
         End If
         If KeyAscii = 13 Then TextBox30.Focus()
