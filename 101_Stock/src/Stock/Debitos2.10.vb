@@ -459,7 +459,7 @@ Partial Public Class Debitos2
         If InStr(Caracteres, Chr(Key)) = 0 Then
             Key = 0
         Else
-            If Key <> Keys.Back Then
+            If Key >= 48 And Key <= 57 Then
                 ' Slashes are appended after the 2nd and 5th characters, so typing 123456 gives
                 ' 12/34/56. No length limit applies here.
                 If TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5 Then
