@@ -200,7 +200,7 @@ Partial Public Class Debitos2
             ' The slash is appended before the typed digit is inserted, which builds dd/mm/yyyy as
             ' the user types. For example, with "12" in the box, typing 3 gives "12/3". Backspace
             ' never adds a slash, so deleting past a slash is possible.
-            If a <> 8 And (TextBox28.Text.Length = 2 Or TextBox28.Text.Length = 5) Then
+            If a >= 48 And a <= 57 And (TextBox28.Text.Length = 2 Or TextBox28.Text.Length = 5) Then
                 TextBox28.AppendText("/")
             End If
             'Sólo pasa el foco si se presiona Enter
