@@ -328,10 +328,10 @@ Partial Public Class DebitosClientes
         Else
             Select Case TextBox7.Text.Length
                 ' At lengths 2 and 5 a slash is appended before the keystroke is inserted, so
-                ' typing 1, 2, 3 gives "12/3". Every accepted key but backspace appends it, Enter
-                ' and '*' included.
+                ' typing 1, 2, 3 gives "12/3". Only a digit appends it; Enter, '*' and
+                ' backspace do not.
                 Case 2, 5
-                    If tecla <> 8 Then
+                    If tecla >= 48 And tecla <= 57 Then
                         TextBox7.AppendText("/")
                     End If
             End Select
