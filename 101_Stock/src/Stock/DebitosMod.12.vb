@@ -499,7 +499,7 @@ Partial Public Class DebitosMod
             tecla = 0
         Else
             ' Slashes are appended after the 2nd and 5th characters, giving a 2/2/rest layout.
-            If tecla <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
+            If tecla >= 48 And tecla <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
 
             If tecla = 13 Then
                 TextBox30.Focus()
