@@ -153,10 +153,10 @@ Partial Public Class DebitosMod
         If InStr(val, Chr(Codigo)) = 0 Then
             Codigo = 0
         Else
-            If Codigo <> 8 Then
+            If Codigo >= 48 And Codigo <= 57 Then
                 ' The slash is appended before the typed character lands, so typing 12345678
-                ' yields 12/34/5678. Enter at length 2 or 5 also appends one; Backspace never
-                ' does.
+                ' yields 12/34/5678. Only a digit appends one; Enter and Backspace
+                ' never do.
                 If TextBox28.Text.Length = 2 Or TextBox28.Text.Length = 5 Then
                     TextBox28.AppendText("/")
                 End If
