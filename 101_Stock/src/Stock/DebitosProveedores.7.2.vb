@@ -207,7 +207,7 @@ Partial Public Class DebitosProveedores
         If KeyAscii = 13 Then
             cmdGrabar.Focus()
         End If
-        If KeyAscii <> 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             If Me.TextBox22.Text.Length = 2 Or Me.TextBox22.Text.Length = 5 Then
                 Me.TextBox22.AppendText("/")
             End If
