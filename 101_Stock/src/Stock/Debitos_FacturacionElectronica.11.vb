@@ -482,7 +482,7 @@ Partial Public Class Debitos_FacturacionElectronica
         Else
             ' A slash is appended after the 2nd and 5th characters, turning ddmmyyyy into
             ' dd/mm/yyyy as it is typed; no length cap is applied.
-            If Not KeyAscii = 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
             If KeyAscii = 13 Then txtTipoComprobante0.Focus()
         End If
         If KeyAscii = 0 Then e.Handled = True
