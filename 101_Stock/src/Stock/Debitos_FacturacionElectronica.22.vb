@@ -143,7 +143,7 @@ Partial Public Class Debitos_FacturacionElectronica
             'introducimos en la caja solo los caracteres que corresponden 
             'a una fecha dd/mm/yyyy
 
-            If cTecla <> 8 And (TextBox28.Text.Length = 2 Or TextBox28.Text.Length = 5) Then
+            If cTecla >= 48 And cTecla <= 57 And (TextBox28.Text.Length = 2 Or TextBox28.Text.Length = 5) Then
 
                 TextBox28.AppendText("/")
 
