@@ -1114,7 +1114,7 @@ Partial Public Class Egresos
         If InStr(FilterString, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
                 TextBox5.AppendText("/")
             End If
             If KeyAscii = 13 Then
