@@ -132,7 +132,7 @@ Partial Public Class EntregaMercaderiaRemision
 
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
 
-        If KeyAscii <> 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             ' The slash is appended before the typed character lands, so typing 01012024 gives
             ' 01/01/2024. Backspace is left out so that deleting back past a slash does not add it
             ' again.
@@ -459,7 +459,7 @@ Partial Public Class EntregaMercaderiaRemision
 
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
 
-        If KeyAscii <> 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             If TextBox30.Text.Length = 2 Or TextBox30.Text.Length = 5 Then
                 TextBox30.AppendText("/")
             End If
@@ -476,7 +476,7 @@ Partial Public Class EntregaMercaderiaRemision
     Private Sub TextBox31_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox31.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
 
-        If KeyAscii <> 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             If TextBox31.Text.Length = 2 Or TextBox31.Text.Length = 5 Then
                 TextBox31.AppendText("/")
             End If
