@@ -527,7 +527,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
     End Sub
     Private Sub TextBox5_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox5.KeyPress
         Dim KeyAscii As Short = Asc(e.KeyChar)
-        If Not KeyAscii = 8 And (Me.TextBox5.Text.Length = 2 Or Me.TextBox5.Text.Length = 5) Then
+        If KeyAscii >= 48 And KeyAscii <= 57 And (Me.TextBox5.Text.Length = 2 Or Me.TextBox5.Text.Length = 5) Then
             Me.TextBox5.AppendText("/")
         End If
         If KeyAscii = 13 Then
