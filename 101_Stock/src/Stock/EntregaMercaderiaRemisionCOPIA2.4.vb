@@ -365,7 +365,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
         ' and "11/22" then "3" gives "11/22/3". Backspace is excluded so that deleting back to
         ' length 2 or 5 does not add another slash. AppendText always puts the slash at the end,
         ' whatever the caret position.
-        If Not KeyAscii = 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             If TextBox30.Text.Length = 2 Or TextBox30.Text.Length = 5 Then
                 TextBox30.AppendText("/")
             End If
@@ -381,7 +381,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
     Private Sub TextBox31_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox31.KeyPress
         Dim KeyAscii As Short = Asc(e.KeyChar)
         ' Same slash rule as TextBox30.
-        If Not KeyAscii = 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             If TextBox31.Text.Length = 2 Or TextBox31.Text.Length = 5 Then
                 TextBox31.AppendText("/")
             End If
