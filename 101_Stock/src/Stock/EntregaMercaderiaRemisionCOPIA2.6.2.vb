@@ -546,7 +546,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
         ' The check runs before the typed character is added, so the slash lands after the 2nd and
         ' 5th characters. Typing "12" and then "0" gives "12/0", building dd/mm/yyyy. Backspace
         ' never adds a slash.
-        If key <> Keys.Back And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
+        If key >= 48 And key <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
         If key = Keys.Enter Then
             TextBox6.Focus()
         End If
