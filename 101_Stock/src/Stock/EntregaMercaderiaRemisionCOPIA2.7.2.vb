@@ -345,10 +345,10 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
     End Sub
     Private Sub TextBox30_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox30.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
-        If KeyAscii <> 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             ' A slash is appended before the third and sixth character. For example, typing eight
-            ' digits in a row yields "nn/nn/nnnn". Any key other than backspace triggers the slash
-            ' at those lengths, Enter included.
+            ' digits in a row yields "nn/nn/nnnn". Only a digit triggers the slash at those
+            ' lengths, so a typed "/" or Enter adds none.
             If (TextBox30.Text.Length = 2 Or TextBox30.Text.Length = 5) Then
                 TextBox30.AppendText("/")
             End If
@@ -362,9 +362,9 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
     End Sub
     Private Sub TextBox31_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox31.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
-        If KeyAscii <> 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             ' Uses the same slash mask as TextBox30: a slash is appended when the text is 2 or 5
-            ' characters long and the key is not backspace.
+            ' characters long and the key is a digit.
             If (TextBox31.Text.Length = 2 Or TextBox31.Text.Length = 5) Then
                 TextBox31.AppendText("/")
             End If
