@@ -91,7 +91,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
         Dim k As Short
         k = Asc(e.KeyChar)
         'verificar fecha
-        If k <> System.Windows.Forms.Keys.Back Then
+        If k >= 48 And k <= 57 Then
             ' Mask for dd/mm/yyyy: the slash is appended before the new character when the text is
             ' already 2 or 5 long. Typing the digits 1 to 8 gives "12/34/5678". The check uses
             ' total length, not caret position.
@@ -550,7 +550,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
         k = Asc(e.KeyChar)
         'verificar fecha
         '-------El dia de la fecha
-        If k <> System.Windows.Forms.Keys.Back Then
+        If k >= 48 And k <= 57 Then
             ' Same slash mask as TextBox5.
             If TextBox30.Text.Length = 2 Or TextBox30.Text.Length = 5 Then TextBox30.AppendText("/")
         End If
@@ -565,7 +565,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
         k = Asc(e.KeyChar)
 
         '-------El dia de la fecha
-        If k <> System.Windows.Forms.Keys.Back Then
+        If k >= 48 And k <= 57 Then
             If TextBox31.Text.Length = 2 Or TextBox31.Text.Length = 5 Then TextBox31.AppendText("/")
         End If
 
