@@ -114,7 +114,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
 
     Private Sub TextBox30_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox30.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
-        If KeyAscii <> 8 And (TextBox30.Text.Length = 2 Or TextBox30.Text.Length = 5) Then
+        If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox30.Text.Length = 2 Or TextBox30.Text.Length = 5) Then
             TextBox30.AppendText("/")
         End If
 
@@ -129,7 +129,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
 
     Private Sub TextBox31_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox31.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
-        If KeyAscii <> 8 And (TextBox31.Text.Length = 2 Or TextBox31.Text.Length = 5) Then
+        If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox31.Text.Length = 2 Or TextBox31.Text.Length = 5) Then
             TextBox31.AppendText("/")
         End If
 
