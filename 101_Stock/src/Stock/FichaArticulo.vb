@@ -519,7 +519,7 @@ Partial Public Class FichaArticulo
         Else
             'Si la tecla presionada es valida
 
-            If tecla <> 8 Then If TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5 Then TextBox15.AppendText("/")
+            If tecla >= 48 And tecla <= 57 Then If TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5 Then TextBox15.AppendText("/")
 
             If tecla = 13 Then TextBox16.Focus()
 
@@ -550,7 +550,7 @@ Partial Public Class FichaArticulo
         Else
             'Si la tecla presionada es valida
 
-            If tecla <> 8 Then If TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5 Then TextBox16.AppendText("/")
+            If tecla >= 48 And tecla <= 57 Then If TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5 Then TextBox16.AppendText("/")
 
             If tecla = 13 Then cmdMostrar.Focus()
 
