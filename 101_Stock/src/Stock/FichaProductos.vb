@@ -793,7 +793,7 @@ Partial Public Class FichaProductos
         ' KeyPress fires before the character is inserted. For example, with "12" in the box,
         ' pressing 3 first appends "/" and the 3 lands after it, giving "12/3". At length 5,
         ' "12/03" becomes "12/03/" before the year.
-        If keyascii <> 8 And e.KeyChar <> "/" Then
+        If keyascii >= 48 And keyascii <= 57 Then
             If (TextBox9.Text.Trim.Length = 2 Or TextBox9.Text.Trim.Length = 5) Then
                 TextBox9.AppendText("/")
             End If
@@ -848,7 +848,7 @@ Partial Public Class FichaProductos
             End If
         End If
         If keyascii = 0 Then e.Handled = True
-        If keyascii <> 8 And e.KeyChar <> "/" Then
+        If keyascii >= 48 And keyascii <= 57 Then
             If (TextBox10.Text.Trim.Length = 2 Or TextBox10.Text.Trim.Length = 5) Then
                 TextBox10.AppendText("/")
             End If
