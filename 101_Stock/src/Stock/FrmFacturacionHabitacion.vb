@@ -980,9 +980,9 @@ Namespace Stock
         Private Sub TextBox5_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox5.KeyPress
 
             Dim KeyAscii As Short = CShort(Asc(e.KeyChar)) ' Devuelve el código del carácter ingresado
-            ' After a key other than backspace, a "/" is appended when the box holds 2 or 5
+            ' Before a digit, a "/" is appended when the box holds 2 or 5
             ' characters, before the typed character is inserted. Typing 0, 1, 0 gives "01/0".
-            If KeyAscii <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
                 TextBox5.AppendText("/")
             End If
             ' Enter moves on to the customer document box.
