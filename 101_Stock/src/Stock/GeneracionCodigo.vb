@@ -254,7 +254,7 @@ Partial Public Class GeneracionCodigo
         ' The key is processed before its character is inserted, so a slash is appended when the
         ' text is 2 or 5 long. For example, "25" then "1" gives "25/1", and "25/12" then "2" gives
         ' "25/12/2". With MaxLength 10, this yields dd/mm/yyyy.
-        If Not KeyAscii = 8 And Not e.KeyChar = "/" And (TextBox6.Text.Trim.Length = 2 Or TextBox6.Text.Trim.Length = 5) Then
+        If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox6.Text.Trim.Length = 2 Or TextBox6.Text.Trim.Length = 5) Then
             TextBox6.AppendText("/")
         End If
 
