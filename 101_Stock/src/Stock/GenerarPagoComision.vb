@@ -449,7 +449,7 @@ Partial Public Class GenerarPagoComision
         Else
             ' A "/" is appended after the 2nd and 5th characters to build dd/MM/yyyy as the user
             ' types. Backspace is excluded so deleting does not add separators.
-            If KeyAscii <> 8 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
                 TextBox2.AppendText("/")
             End If
             If KeyAscii = 13 Then TextBox13.Focus()
@@ -472,7 +472,7 @@ Partial Public Class GenerarPagoComision
         If InStr(CStr(InBind), Chr(KeyAscii), CompareMethod.Text) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
                 TextBox13.AppendText("/")
             End If
             If KeyAscii = 13 Then cmdMostrar.Focus()
