@@ -1022,10 +1022,10 @@ saletextbox12:
 
     Private Sub TextBox5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
         Dim tecla As Short = Asc(e.KeyChar)
-        ' Not applies to the comparison, so every key except Backspace appends "/" when the text
+        ' Only a digit appends "/", when the text
         ' is 2 or 5 characters long. The slash goes in before the key itself is added. Typing 1,
         ' 2, 0, 3 gives "12/03", the dd/MM/yyyy shape that MaxLength 10 fits.
-        If Not tecla = 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
+        If tecla >= 48 And tecla <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
         If tecla = 13 Then
             TextBox6.Focus()
         End If
@@ -1034,7 +1034,7 @@ saletextbox12:
 
     Private Sub TextBox6_KeyPress(sender As Object, e As Windows.Forms.KeyPressEventArgs) Handles TextBox6.KeyPress
         Dim tecla As Short = Asc(e.KeyChar)
-        If Not tecla = 8 And (TextBox6.Text.Length = 2 Or TextBox6.Text.Length = 5) Then TextBox6.AppendText("/")
+        If tecla >= 48 And tecla <= 57 And (TextBox6.Text.Length = 2 Or TextBox6.Text.Length = 5) Then TextBox6.AppendText("/")
         If tecla = 13 Then
             TextBox4.Focus()
         End If
