@@ -365,7 +365,7 @@ Partial Public Class InfVentasAnuladasAuditoria
         If InStr(valido, Chr(KeyAscii), CompareMethod.Text) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 Then
+            If KeyAscii >= 48 And KeyAscii <= 57 Then
                 ' A slash is appended before the third and sixth characters. Typing 0,1,0,3 gives
                 ' "01/03".
                 If Me.TextBox1.Text.Length = 2 Or Me.TextBox1.Text.Length = 5 Then
@@ -397,7 +397,7 @@ Partial Public Class InfVentasAnuladasAuditoria
         If InStr(valido, Chr(KeyAscii), CompareMethod.Text) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 Then
+            If KeyAscii >= 48 And KeyAscii <= 57 Then
                 If Me.TextBox2.Text.Length = 2 Or Me.TextBox2.Text.Length = 5 Then
                     Me.TextBox2.AppendText("/")
                 End If
