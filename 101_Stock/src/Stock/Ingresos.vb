@@ -906,7 +906,7 @@ Partial Public Class Ingresos
             bytAscii = Nothing
         Else
             ' agregamos la barra separadora de la fecha
-            If bytAscii <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+            If bytAscii >= 48 And bytAscii <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
                 TextBox5.AppendText("/")
             End If
             If bytAscii = 13 Then TextBox6.Focus()
