@@ -848,7 +848,7 @@ Partial Public Class MantenimientoListaVendedorComision
         End If
 
         If Tecla = 0 Then e.Handled = True
-        If Tecla <> 8 And e.KeyChar <> "/" Then
+        If Tecla >= 48 And Tecla <= 57 Then
             ' KeyPress fires before the typed character is inserted, so the slash goes after the
             ' existing text. Example: with "12" in the box, typing 0 appends "/" and then "0",
             ' giving "12/0". With "12/05", the next digit 2 gives "12/05/2". Backspace and a typed
