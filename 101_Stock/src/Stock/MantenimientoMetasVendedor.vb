@@ -827,7 +827,7 @@ Partial Public Class MantenimientoMetasVendedor
 
         ' KeyPress runs before the typed character is inserted, so the slash lands ahead of it.
         ' Typing 1,2,3,4,5 gives "12/34/5". Backspace and a typed slash never add another one.
-        If Tecla <> 8 And e.KeyChar <> "/" And (TextBox3.Text.Trim.Length = 2 Or TextBox3.Text.Trim.Length = 5) Then
+        If Tecla >= 48 And Tecla <= 57 And (TextBox3.Text.Trim.Length = 2 Or TextBox3.Text.Trim.Length = 5) Then
             TextBox3.AppendText("/")
         End If
 
