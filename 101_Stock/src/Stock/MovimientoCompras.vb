@@ -544,7 +544,7 @@ Partial Public Class MovimientoCompras
             ' KeyPress runs before the character is inserted, so the slash goes in first. After
             ' "25" the next digit gives "25/1", and after "25/12" the next digit gives "25/12/2".
             ' Backspace is excluded so deleting back to those lengths adds nothing.
-            If (keyA <> 8) And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+            If keyA >= 48 And keyA <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
                 TextBox15.AppendText("/")
             End If
 
@@ -574,7 +574,7 @@ Partial Public Class MovimientoCompras
         If InStr(Fecha, Chr(keyA)) = 0 Then
             keyA = 0
         Else
-            If (keyA <> 8) And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
+            If keyA >= 48 And keyA <= 57 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
                 TextBox16.AppendText("/")
             End If
 
