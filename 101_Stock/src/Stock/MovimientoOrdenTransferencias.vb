@@ -451,7 +451,7 @@ Partial Public Class MovimientoOrdenTransferencias
         If InStr(NoValido, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 Then
+            If KeyAscii >= 48 And KeyAscii <= 57 Then
                 ' The slash is appended before the typed character is inserted. Typing eight
                 ' digits in a row, "DDMMYYYY", gives the ten-character "DD/MM/YYYY" shape, which
                 ' exactly fills MaxLength 10. Backspace is left out so that deleting back to
@@ -475,7 +475,7 @@ Partial Public Class MovimientoOrdenTransferencias
         If InStr(NoValido, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 Then
+            If KeyAscii >= 48 And KeyAscii <= 57 Then
                 ' Same auto-slash rule as the "from" box: a slash goes in when the text is 2 or 5
                 ' characters long, before the typed character lands.
                 If TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5 Then
