@@ -446,7 +446,7 @@ Partial Public Class MovimientoTransferenciasCheck
             ' A slash is appended before the typed key lands once the text reaches two or five
             ' characters, so typing 01012024 gives 01/01/2024, which fills MaxLength 10. Backspace
             ' is excluded so deleting back past a slash does not add it again.
-            If keyascii <> 8 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+            If keyascii >= 48 And keyascii <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
                 TextBox15.AppendText("/")
             End If
             If keyascii = 13 Then
@@ -465,7 +465,7 @@ Partial Public Class MovimientoTransferenciasCheck
         If InStr(elcaracter, Chr(keyascii), vbTextCompare) = 0 Then
             keyascii = 0
         Else
-            If keyascii <> 8 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
+            If keyascii >= 48 And keyascii <= 57 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
                 TextBox16.AppendText("/")
             End If
             If keyascii = 13 Then
