@@ -348,7 +348,7 @@ Partial Public Class MovimientoVentasHechauka
 
         ' A slash is appended after the day (2 chars) and the month (5 chars), so typing only
         ' digits yields dd/MM/yyyy within MaxLength 10.
-        If Key <> 8 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) And e.KeyChar <> "/" Then
+        If Key >= 48 And Key <= 57 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
             TextBox2.AppendText("/")
         End If
 
@@ -376,7 +376,7 @@ Partial Public Class MovimientoVentasHechauka
             Key = 0
         End If
 
-        If Key <> 8 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) And e.KeyChar <> "/" Then
+        If Key >= 48 And Key <= 57 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
             TextBox13.AppendText("/")
         End If
 
