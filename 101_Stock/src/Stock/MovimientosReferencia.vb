@@ -531,7 +531,7 @@ Partial Public Class MovimientosReferencia
             ' reaches the box.
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 Then
+            If KeyAscii >= 48 And KeyAscii <= 57 Then
                 ' Length is read before the pressed character goes in, so a slash is added after
                 ' the 2nd and 5th characters. Eight digits typed in a row come out as dd/mm/yyyy,
                 ' 10 characters, which matches MaxLength 10.
@@ -561,7 +561,7 @@ Partial Public Class MovimientosReferencia
         If vb.InStr(cadena_numeros, vb.Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 Then
+            If KeyAscii >= 48 And KeyAscii <= 57 Then
                 If TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5 Then
                     TextBox16.AppendText("/")
                 End If
