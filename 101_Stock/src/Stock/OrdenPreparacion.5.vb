@@ -180,7 +180,7 @@ Partial Public Class OrdenPreparacion
 
     Private Sub TextBox5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
-        If KeyAscii <> 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             If Me.TextBox5.Text.Length = 2 Or Me.TextBox5.Text.Length = 5 Then
                 Me.TextBox5.AppendText("/")
             End If
@@ -235,7 +235,7 @@ Partial Public Class OrdenPreparacion
 
     Private Sub TextBox30_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox30.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
-        If KeyAscii <> 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             If Me.TextBox30.Text.Length = 2 Or Me.TextBox30.Text.Length = 5 Then
                 Me.TextBox30.AppendText("/")
             End If
