@@ -455,7 +455,7 @@ Partial Public Class OrdenPreparacionJefe
     End Sub
     Private Sub TextBox5_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
         Dim KeyAscii As Short = Asc(e.KeyChar)
-        If KeyAscii <> 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
 
             ' The slash is appended at the end when the text already has 2 or 5 characters,
             ' whatever the caret position. So "ddmmyyyy" typed in order becomes "dd/mm/yyyy".
@@ -517,10 +517,10 @@ Partial Public Class OrdenPreparacionJefe
     End Sub
     Private Sub TextBox30_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox30.KeyPress
         Dim KeyAscii As Short = Asc(e.KeyChar)
-        If KeyAscii <> 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
 
             ' Same mask as the sale date: after 2 and 5 characters a slash is appended at the end,
-            ' and Enter also triggers it.
+            ' before a digit only.
             If TextBox30.Text.Length = 2 Or TextBox30.Text.Length = 5 Then
                 TextBox30.AppendText("/")
             End If
