@@ -465,7 +465,7 @@ Partial Public Class PagoComisionVendedoresPorcentajeResumenPorCobros
         Else
             ' A slash is appended once two or five characters are present, so typing 01012024
             ' yields 01/01/2024.
-            If KeyAscii <> Keys.Back And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
                 TextBox2.AppendText("/")
             End If
 
@@ -493,7 +493,7 @@ Partial Public Class PagoComisionVendedoresPorcentajeResumenPorCobros
         If InStr(BuscarTexto, Chr(KeyAscii), CompareMethod.Text) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> Keys.Back And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
 
                 TextBox13.AppendText("/")
 
