@@ -293,7 +293,7 @@ Partial Public Class PedidoResposicion
 
         ' Example: with "25" in the field, typing "1" appends "/" first, and the key then lands
         ' after it, giving "25/1". The same happens at length 5 for the second slash.
-        If KeyAscii <> 8 And e.KeyChar <> "/" Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
 
             If TextBox7.Text.Trim.Length = 2 Or TextBox7.Text.Trim.Length = 5 Then
                 TextBox7.AppendText("/")
