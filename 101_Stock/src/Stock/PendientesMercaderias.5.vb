@@ -278,7 +278,7 @@ Partial Public Class PendientesMercaderias
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         ' Inserts the separators as the user types. After "12" the next key adds "/", and after
         ' "12/03" another "/" follows. Backspace is left alone so separators can be erased.
-        If KeyAscii <> 8 And (TextBox30.Text.Length = 2 Or TextBox30.Text.Length = 5) Then
+        If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox30.Text.Length = 2 Or TextBox30.Text.Length = 5) Then
             TextBox30.AppendText("/")
         End If
         If KeyAscii = 13 Then
@@ -291,7 +291,7 @@ Partial Public Class PendientesMercaderias
 
     Private Sub TextBox31_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox31.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
-        If KeyAscii <> 8 And (TextBox31.Text.Length = 2 Or TextBox31.Text.Length = 5) Then
+        If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox31.Text.Length = 2 Or TextBox31.Text.Length = 5) Then
             TextBox31.AppendText("/")
         End If
         If KeyAscii = 13 Then
