@@ -385,7 +385,7 @@ Partial Public Class PlanillaAcopio
             Key_ascii = 0
             TextBox3.Text = funFecha()
         End If
-        If Key_ascii <> 8 And e.KeyChar <> "/" And (TextBox3.Text.Trim.Length = 2 Or TextBox3.Text.Trim.Length = 5) Then
+        If Key_ascii >= 48 And Key_ascii <= 57 And (TextBox3.Text.Trim.Length = 2 Or TextBox3.Text.Trim.Length = 5) Then
             TextBox3.AppendText("/")
         End If
         If Key_ascii = 0 Then
@@ -433,7 +433,7 @@ Partial Public Class PlanillaAcopio
             Key_ascii = 0
             TextBox6.Text = funFecha()
         End If
-        If Key_ascii <> 8 And e.KeyChar <> "/" And (TextBox6.Text.Trim.Length = 2 Or TextBox6.Text.Trim.Length = 5) Then
+        If Key_ascii >= 48 And Key_ascii <= 57 And (TextBox6.Text.Trim.Length = 2 Or TextBox6.Text.Trim.Length = 5) Then
             TextBox6.AppendText("/")
         End If
         If Key_ascii = 0 Then
