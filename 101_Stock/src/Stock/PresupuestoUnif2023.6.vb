@@ -93,7 +93,7 @@ Partial Public Class PresupuestoUnif2023
 
     Private Sub TextBox5_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
         Dim keyascii As Short = CShort(Asc(e.KeyChar))
-        If keyascii <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        If keyascii >= 48 And keyascii <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
             TextBox5.AppendText("/")
         End If
         If keyascii = 13 Then
