@@ -323,7 +323,7 @@ Partial Public Class PresupuestoVenta
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         ' A slash is inserted once 2 and once 5 characters are present, before the next key lands,
         ' giving the NN/NN/NNNN shape; Backspace is left out so deleting never adds a slash back.
-        If KeyAscii <> 8 Then 'BACKSPACE 
+        If KeyAscii >= 48 And KeyAscii <= 57 Then 'BACKSPACE 
             If (Me.TextBox5.Text.Length = 2 Or Me.TextBox5.Text.Length = 5) Then
                 Me.TextBox5.AppendText("/")
             End If
