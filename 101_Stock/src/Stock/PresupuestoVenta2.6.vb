@@ -500,9 +500,9 @@ Partial Public Class PresupuestoVenta2
         Dim Car As Short
 
         Car = Asc(e.KeyChar)
-        ' A slash is appended when the text reaches 2 or 5 characters, unless the key is backspace
-        ' (8). Typing 01062014 therefore gives 01/06/2014.
-        If Car <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        ' A slash is appended when the text reaches 2 or 5 characters, when the key is a digit
+        ' (48-57). Typing 01062014 therefore gives 01/06/2014.
+        If Car >= 48 And Car <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
             TextBox5.AppendText("/")
         End If
         If Car = 13 Then TextBox6.Focus()
