@@ -558,7 +558,7 @@ Partial Public Class PresupuestoVentaDolarNeto
 
         ndx = Asc(e.KeyChar)
 
-        If Not ndx = 8 Then
+        If ndx >= 48 And ndx <= 57 Then
             ' Backspace is excluded so deleting does not add slashes. The slash is appended before
             ' the typed character lands, giving a dd/mm/yyyy shape as digits are typed.
             If TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5 Then
