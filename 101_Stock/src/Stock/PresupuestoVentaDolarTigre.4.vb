@@ -515,9 +515,9 @@ Partial Public Class PresupuestoVentaDolarTigre
 
     Private Sub TextBox5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
         Dim KeyAscii As Short = Asc(e.KeyChar)
-        ' Any key except backspace adds a slash after the 2nd and 5th characters. Typing 12345678
+        ' A digit adds a slash after the 2nd and 5th characters. Typing 12345678
         ' therefore shows as 12/34/5678. The slash is appended at the end of the text.
-        If KeyAscii <> 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             If TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5 Then
                 TextBox5.AppendText("/")
             End If
