@@ -492,8 +492,8 @@ Partial Public Class PresupuestoVentaNeto
     Private Sub TextBox5_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
         Dim c As Short
         c = Asc(e.KeyChar)
-        If Not c = 8 Then
-            ' Works as a date mask. Unless the key is backspace, a "/" is appended when the text
+        If c >= 48 And c <= 57 Then
+            ' Works as a date mask. Before a digit, a "/" is appended when the text
             ' has 2 or 5 characters, before the typed key lands. Typing "3" after "12" gives
             ' "12/3".
             If TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5 Then
