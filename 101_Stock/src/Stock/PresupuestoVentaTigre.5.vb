@@ -137,7 +137,7 @@ Partial Public Class PresupuestoVentaTigre
     Private Sub TextBox5_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox5.KeyPress
 
         Dim KeyAscii = CShort(Asc(e.KeyChar))
-        If KeyAscii <> 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             If TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5 Then
                 TextBox5.AppendText("/")
             End If
