@@ -866,7 +866,7 @@ Partial Public Class ProcesoActualizacionDeClientesInactivos
         If InStr(textoValido, Chr(key)) = 0 Then
             key = 0
         Else
-            If key <> Keys.Back And key <> 47 And key <> Keys.Enter And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+            If key >= 48 And key <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
                 TextBox15.AppendText("/")
             End If
             If key = Keys.Enter Then
