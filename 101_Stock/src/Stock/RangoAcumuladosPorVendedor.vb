@@ -574,7 +574,7 @@ Partial Public Class RangoAcumuladosPorVendedor
 
         Else
             ' Backspace is excluded so deleting does not add the slash again.
-            If tecla <> 8 Then
+            If tecla >= 48 And tecla <= 57 Then
                 ' A slash is appended before the third and sixth characters, so typing 1, 2, 0, 3
                 ' gives 12/03.
                 If TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5 Then
@@ -596,7 +596,7 @@ Partial Public Class RangoAcumuladosPorVendedor
             tecla = 0
 
         Else
-            If tecla <> 8 Then
+            If tecla >= 48 And tecla <= 57 Then
                 If TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5 Then
 
                     TextBox13.AppendText("/")
