@@ -566,7 +566,7 @@ Partial Public Class RangoAntiguedadStock
         Else
             ' Inserts the separators as the user types, at positions 2 and 5, to build dd/MM/yyyy.
             ' Backspace is excluded so deleting past a slash does not add it back.
-            If Tecla <> 8 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
+            If Tecla >= 48 And Tecla <= 57 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
                 TextBox2.AppendText("/")
             End If
             If Tecla = 13 Then
@@ -592,7 +592,7 @@ Partial Public Class RangoAntiguedadStock
         If InStr(charfoto, Chr(Tecla), CompareMethod.Text) = 0 Then
             Tecla = 0
         End If
-        If Tecla <> 8 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
+        If Tecla >= 48 And Tecla <= 57 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
             TextBox13.AppendText("/")
         End If
         If Tecla = 13 Then
