@@ -469,7 +469,7 @@ Partial Public Class RangoAnuladasTransferencia
             KeyAscii = 0
         End If
         'Valida que al escribir la fecha se le ponga el slash
-        If KeyAscii <> 8 And e.KeyChar <> "/" Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             If TextBox15.Text.Trim.Length = 2 Or TextBox15.Text.Trim.Length = 5 Then
                 TextBox15.AppendText("/")
             End If
@@ -487,7 +487,7 @@ Partial Public Class RangoAnuladasTransferencia
         End If
         If KeyAscii = 13 Then TextBox13.Focus()
         'Valida que al escribir la fecha se le ponga el slash
-        If KeyAscii <> 8 And e.KeyChar <> "/" Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             If TextBox16.Text.Trim.Length = 2 Or TextBox16.Text.Trim.Length = 5 Then
                 TextBox16.AppendText("/")
             End If
