@@ -250,7 +250,7 @@ Partial Public Class RangoChequesEspeciales
         If InStr(cadena, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 Then
+            If KeyAscii >= 48 And KeyAscii <= 57 Then
                 If TextBox1.Text.Length = 2 Or TextBox1.Text.Length = 5 Then
                     TextBox1.AppendText("/")
                 End If
@@ -277,7 +277,7 @@ Partial Public Class RangoChequesEspeciales
         If InStr(cadena, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 Then
+            If KeyAscii >= 48 And KeyAscii <= 57 Then
                 If TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5 Then
                     TextBox2.AppendText("/")
                 End If
