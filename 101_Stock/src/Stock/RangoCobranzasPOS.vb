@@ -243,7 +243,7 @@ Partial Public Class RangoCobranzasPOS
             ' A slash is added when the text is 2 or 5 characters long, so typing eight digits
             ' gives dd/MM/yyyy within MaxLength 10. For example, after "15" the next digit 0 gives
             ' "15/0". Backspace, Enter and a typed slash add nothing.
-            If Keyascii <> 8 And Keyascii <> 13 And (TextBox1.Text.Length = 2 Or TextBox1.Text.Length = 5) And e.KeyChar <> "/" Then
+            If Keyascii >= 48 And Keyascii <= 57 And (TextBox1.Text.Length = 2 Or TextBox1.Text.Length = 5) Then
                 TextBox1.AppendText("/")
             End If
             If Keyascii = 13 Then
@@ -269,7 +269,7 @@ Partial Public Class RangoCobranzasPOS
         If InStr(Cad, Chr(Keyascii)) = 0 Then
             Keyascii = 0
         Else
-            If Keyascii <> 8 And Keyascii <> 13 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) And e.KeyChar <> "/" Then
+            If Keyascii >= 48 And Keyascii <= 57 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
                 TextBox2.AppendText("/")
             End If
             If Keyascii = 13 Then
