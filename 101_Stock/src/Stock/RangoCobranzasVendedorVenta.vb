@@ -377,8 +377,8 @@ Partial Public Class RangoCobranzasVendedorVenta
             tecla = 0
         Else
 
-            ' Backspace and Enter are excluded so deleting or confirming does not add a slash.
-            If tecla <> 8 And tecla <> 13 Then
+            ' Only a digit adds a slash, so deleting, confirming or a typed "/" does not.
+            If tecla >= 48 And tecla <= 57 Then
                 ' The slash is added before the typed character lands, so typing eight digits
                 ' gives dd/mm/yyyy within MaxLength 10, e.g. "05" then "0" becomes "05/0".
                 If Me.TextBox2.Text.Length = 2 Or Me.TextBox2.Text.Length = 5 Then
@@ -405,7 +405,7 @@ Partial Public Class RangoCobranzasVendedorVenta
             tecla = 0
         Else
 
-            If tecla <> 8 And tecla <> 13 Then
+            If tecla >= 48 And tecla <= 57 Then
                 If Me.TextBox13.Text.Length = 2 Or Me.TextBox13.Text.Length = 5 Then
                     Me.TextBox13.AppendText("/")
                 End If
@@ -628,7 +628,7 @@ Partial Public Class RangoCobranzasVendedorVenta
             tecla = 0
         Else
 
-            If tecla <> 8 And tecla <> 13 Then
+            If tecla >= 48 And tecla <= 57 Then
                 If Me.TextBox3.Text.Length = 2 Or Me.TextBox3.Text.Length = 5 Then
                     Me.TextBox3.AppendText("/")
                 End If
@@ -654,7 +654,7 @@ Partial Public Class RangoCobranzasVendedorVenta
             tecla = 0
         Else
 
-            If tecla <> 8 And tecla <> 13 Then
+            If tecla >= 48 And tecla <= 57 Then
                 If Me.TextBox1.Text.Length = 2 Or Me.TextBox1.Text.Length = 5 Then
                     Me.TextBox1.AppendText("/")
                 End If
