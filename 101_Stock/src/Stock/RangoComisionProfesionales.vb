@@ -354,7 +354,7 @@ Partial Public Class RangoComisionProfesionales
         If InStr(Caracteres, Chr(Tecla)) = 0 Then Tecla = 0
         ' KeyPress runs before the character is inserted, so the slash lands first. With "01"
         ' already typed, pressing 0 gives "01/0", building dd/MM/yyyy within MaxLength 10.
-        If Not (Tecla = 8) And Tecla <> 0 And Tecla <> 13 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) And e.KeyChar <> "/" Then
+        If Tecla >= 48 And Tecla <= 57 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
             Me.TextBox2.AppendText("/")
         End If
         If Tecla = Teclas.Enter Then TextBox13.Focus()
