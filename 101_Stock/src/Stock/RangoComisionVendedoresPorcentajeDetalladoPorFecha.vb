@@ -392,7 +392,7 @@ Partial Public Class RangoComisionVendedoresPorcentajeDetalladoPorFecha
         End If
         ' A slash is appended once the text reaches 2 or 5 characters, so eight typed digits give
         ' dd/mm/yyyy.
-        If KeyAscii <> 0 And KeyAscii <> Keys.Enter And KeyAscii <> Keys.Back And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) And e.KeyChar <> "/" Then
+        If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
             TextBox2.AppendText("/")
         End If
         If KeyAscii = Keys.Enter Then
@@ -421,7 +421,7 @@ Partial Public Class RangoComisionVendedoresPorcentajeDetalladoPorFecha
         If InStr(permitidos, Chr(KeyAscii), CompareMethod.Text) = 0 Then
             KeyAscii = 0
         End If
-        If KeyAscii <> 0 And KeyAscii <> Keys.Enter And KeyAscii <> Keys.Back And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) And e.KeyChar <> "/" Then
+        If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
             TextBox13.AppendText("/")
         End If
         If KeyAscii = Keys.Enter Then
