@@ -467,7 +467,7 @@ Partial Public Class RangoComisionVendedoresPorcentajeResumenPorCobros
         Else
             ' A slash is added once the text is 2 or 5 characters long, so typing 0, 1, 0 gives
             ' "01/0".
-            If KeyAscii <> 8 And (Me.TextBox2.Text.Length = 2 Or Me.TextBox2.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (Me.TextBox2.Text.Length = 2 Or Me.TextBox2.Text.Length = 5) Then
                 Me.TextBox2.AppendText("/")
             End If
             If KeyAscii = 13 Then
@@ -492,7 +492,7 @@ Partial Public Class RangoComisionVendedoresPorcentajeResumenPorCobros
         If InStr(Pulsacion, Chr(KeyAscii), CompareMethod.Text) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 And (Me.TextBox13.Text.Length = 2 Or Me.TextBox13.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (Me.TextBox13.Text.Length = 2 Or Me.TextBox13.Text.Length = 5) Then
                 Me.TextBox13.AppendText("/")
             End If
             If KeyAscii = 13 Then
