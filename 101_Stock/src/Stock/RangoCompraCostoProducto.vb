@@ -303,7 +303,7 @@ Partial Public Class RangoCompraCostoProducto
             ' The slash is appended before the typed character lands, so typing 2, 5 and 1 gives
             ' "25/1". At length 5 the next key gives "25/12/2". Backspace is exempt so deleting
             ' past a slash does not add it back.
-            If keyascii <> 8 And (TextBox1.Text.Length = 2 Or TextBox1.Text.Length = 5) Then
+            If keyascii >= 48 And keyascii <= 57 And (TextBox1.Text.Length = 2 Or TextBox1.Text.Length = 5) Then
                 TextBox1.AppendText("/")
             End If
             If keyascii = 13 Then
@@ -327,7 +327,7 @@ Partial Public Class RangoCompraCostoProducto
         If InStr(tecla, Chr(keyascii), CompareMethod.Text) = 0 Then
             keyascii = 0
         Else
-            If keyascii <> 8 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
+            If keyascii >= 48 And keyascii <= 57 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
                 TextBox2.AppendText("/")
             End If
             If keyascii = 13 Then
