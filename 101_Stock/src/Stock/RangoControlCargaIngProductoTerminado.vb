@@ -523,7 +523,7 @@ Partial Public Class RangoControlCargaIngProductoTerminado
             ' Adds the separator as the third and sixth character, so after typing "12" the next
             ' digit lands as "12/3". MaxLength 10 leaves room for two-digit day and month and a
             ' four-digit year.
-            If Tecla <> 8 And Tecla <> 13 And Tecla <> 47 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then TextBox15.AppendText("/")
+            If Tecla >= 48 And Tecla <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then TextBox15.AppendText("/")
             If Tecla = 13 Then
                 TextBox16.Focus()
             End If
@@ -548,7 +548,7 @@ Partial Public Class RangoControlCargaIngProductoTerminado
         If InStr(Letras, Chr(Tecla)) = 0 Then
             Tecla = 0
         Else
-            If Tecla <> 8 And Tecla <> 13 And Tecla <> 47 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then TextBox16.AppendText("/")
+            If Tecla >= 48 And Tecla <= 57 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then TextBox16.AppendText("/")
             If Tecla = 13 Then
                 TextBox5.Focus()
             End If
