@@ -525,7 +525,7 @@ Partial Public Class RangoControlCargaOrdenProduccion
             KeyAscii = 0
         Else
 
-            If KeyAscii <> 8 And KeyAscii <> 13 And KeyAscii <> 47 Then
+            If KeyAscii >= 48 And KeyAscii <= 57 Then
                 ' The slash is appended before the pressed character is inserted, so typing
                 ' 01012024 yields 01/01/2024 within the 10-character limit.
                 If TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5 Then
@@ -556,7 +556,7 @@ Partial Public Class RangoControlCargaOrdenProduccion
             KeyAscii = 0
         Else
 
-            If KeyAscii <> 8 And KeyAscii <> 13 And KeyAscii <> 47 Then
+            If KeyAscii >= 48 And KeyAscii <= 57 Then
                 If TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5 Then
                     TextBox16.AppendText("/")
                 End If
