@@ -572,10 +572,10 @@ Partial Public Class RangoControlCargaOrdenesCompra
         If (InStr(parte, Chr(keyAscii), CompareMethod.Text) = 0) Then
             keyAscii = 0
         Else
-            ' Comparison binds tighter than Not, so this reads as "not Backspace, and the length
+            ' This reads as "a digit, and the length
             ' is 2 or 5". The slash is added before the typed character lands, so typing eight
             ' digits gives the dd/mm/yyyy shape that fills MaxLength 10.
-            If Not keyAscii = 8 And Not keyAscii = 47 And Not keyAscii = 13 And Not TextBox15.Text.EndsWith("/") And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then _
+            If keyAscii >= 48 And keyAscii <= 57 And Not TextBox15.Text.EndsWith("/") And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then _
                 TextBox15.AppendText("/")
             If keyAscii = 13 Then
                 TextBox16.Focus()
@@ -598,7 +598,7 @@ Partial Public Class RangoControlCargaOrdenesCompra
         If (InStr(parte, Chr(keyAscii), CompareMethod.Text) = 0) Then
             keyAscii = 0
         Else
-            If Not keyAscii = 8 And Not keyAscii = 47 And Not keyAscii = 13 And Not TextBox16.Text.EndsWith("/") And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then _
+            If keyAscii >= 48 And keyAscii <= 57 And Not TextBox16.Text.EndsWith("/") And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then _
                 TextBox16.AppendText("/")
 
             If keyAscii = 13 Then
