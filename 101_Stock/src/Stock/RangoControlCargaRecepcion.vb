@@ -477,7 +477,7 @@ PaintEventArgs)
         If InStr(caracteresvalidos, Chr(Tecla), CompareMethod.Text) = 0 Then
             Tecla = 0
         Else
-            If Not Tecla = 8 And Not Tecla = 13 And Not Tecla = 47 Then
+            If Tecla >= 48 And Tecla <= 57 Then
                 If TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5 Then
                     TextBox15.AppendText("/")
                 End If
@@ -504,7 +504,7 @@ PaintEventArgs)
         If InStr(caracteresvalidos, Chr(Tecla), CompareMethod.Text) = 0 Then
             Tecla = 0
         Else
-            If Not Tecla = 8 And Not Tecla = 13 And Not Tecla = 47 Then
+            If Tecla >= 48 And Tecla <= 57 Then
                 If TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5 Then
                     TextBox16.AppendText("/")
                 End If
