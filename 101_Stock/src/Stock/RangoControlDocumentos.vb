@@ -389,7 +389,7 @@ Partial Public Class RangoControlDocumentos
         ' The slash is added to the end of the text before the typed character is inserted. For
         ' example, "15" followed by typing 0 gives "15/0". The check uses text length, not caret
         ' position.
-        If KeyAscii <> 8 And (Me.TextBox3.Text.Trim.Length = 2 Or Me.TextBox3.Text.Trim.Length = 5) And e.KeyChar <> "/" Then
+        If KeyAscii >= 48 And KeyAscii <= 57 And (Me.TextBox3.Text.Trim.Length = 2 Or Me.TextBox3.Text.Trim.Length = 5) Then
             Me.TextBox3.AppendText("/")
         End If
         If KeyAscii = 13 Then
@@ -450,7 +450,7 @@ Partial Public Class RangoControlDocumentos
             Call Mensaje("Fecha de hoy cargada")
             e.Handled = True
         End If
-        If KeyAscii <> 8 And (Me.TextBox9.Text.Trim.Length = 2 Or Me.TextBox9.Text.Trim.Length = 5) And e.KeyChar <> "/" Then
+        If KeyAscii >= 48 And KeyAscii <= 57 And (Me.TextBox9.Text.Trim.Length = 2 Or Me.TextBox9.Text.Trim.Length = 5) Then
             Me.TextBox9.AppendText("/")
         End If
         If KeyAscii = 13 Then
