@@ -464,7 +464,7 @@ Partial Public Class RangoEntregaMercaDup
         Else
             ' A slash is appended when the text reaches 2 or 5 characters, so typing 12345678
             ' fills in as 12/34/5678.
-            If keyAscii <> 8 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then TextBox2.AppendText("/")
+            If keyAscii >= 48 And keyAscii <= 57 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then TextBox2.AppendText("/")
             If keyAscii = 13 Then TextBox13.Focus()
             ' '*' replaces the box with today's date.
             If keyAscii = 42 Then TextBox2.Text = funFecha() : keyAscii = 0
@@ -477,7 +477,7 @@ Partial Public Class RangoEntregaMercaDup
         Dim Cfechas As Object
         Cfechas = "/0123456789" & Chr(8) & Chr(13) & Chr(42)
         If InStr(Cfechas, Chr(keyAscii), CompareMethod.Text) = 0 Then keyAscii = 0
-        If keyAscii <> 0 And keyAscii <> 8 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then TextBox13.AppendText("/")
+        If keyAscii >= 48 And keyAscii <= 57 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then TextBox13.AppendText("/")
         If keyAscii = 13 Then TextBox17.Focus()
         If keyAscii = 42 Then TextBox13.Text = funFecha() : keyAscii = 0
         If keyAscii = 0 Then e.Handled = True
