@@ -308,7 +308,7 @@ Partial Public Class RangoEstadisticoClientesImporte
         Else
             ' A slash is appended after the day and the month: typing 1, 5 and then 0 gives
             ' "15/0", and so on to dd/mm/yyyy within the ten-character limit.
-            If KeyAscii <> 8 And KeyAscii <> 47 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then TextBox15.AppendText("/")
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then TextBox15.AppendText("/")
             If KeyAscii = 13 Then TextBox16.Focus()
             ' The asterisk is replaced by today's date and swallowed so it never reaches the text.
             If KeyAscii = 42 Then
@@ -324,7 +324,7 @@ Partial Public Class RangoEstadisticoClientesImporte
         If InStr(Numeros, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii <> 8 And KeyAscii <> 47 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then TextBox16.AppendText("/")
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then TextBox16.AppendText("/")
             If KeyAscii = 13 Then TextBox18.Focus()
             If KeyAscii = 42 Then
                 TextBox16.Text = Now.ToShortDateString
