@@ -343,7 +343,7 @@ Partial Public Class RangoEstadisticoCompraVentaAnual
         If InStr(CStr(validos), Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
-            If Not KeyAscii = 8 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
                 TextBox2.AppendText("/")
             End If
             If KeyAscii = 13 Then TextBox3.Focus()
@@ -359,7 +359,7 @@ Partial Public Class RangoEstadisticoCompraVentaAnual
         Else
             ' Same automatic slash as in the Desde box. Backspace is excluded so deleting a
             ' character does not add a '/'.
-            If Not KeyAscii = 8 And (TextBox3.Text.Length = 2 Or TextBox3.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox3.Text.Length = 2 Or TextBox3.Text.Length = 5) Then
                 TextBox3.AppendText("/")
             End If
             If KeyAscii = 13 Then cmdMostrar.Focus()
