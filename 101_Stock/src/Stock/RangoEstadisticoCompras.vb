@@ -727,7 +727,7 @@ Partial Public Class RangoEstadisticoCompras
         ' Inserts the separators for a dd/mm/yyyy entry. When the text is 2 or 5 characters long,
         ' a slash is appended before the pressed character lands, so typing "25" and then "1"
         ' gives "25/1".
-        If tecla <> 0 And (Not tecla = Keys.Back) And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then TextBox15.AppendText("/")
+        If tecla >= 48 And tecla <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then TextBox15.AppendText("/")
         If tecla = 13 Then
             TextBox16.Focus()
         End If
@@ -748,7 +748,7 @@ Partial Public Class RangoEstadisticoCompras
         If InStr(teclapermitida, Chr(tecla)) = 0 Then
             tecla = 0
         End If
-        If tecla <> 0 And (Not tecla = Keys.Back) And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then TextBox16.AppendText("/")
+        If tecla >= 48 And tecla <= 57 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then TextBox16.AppendText("/")
         If tecla = 13 Then
             cmdMostrar.Focus()
         End If
