@@ -789,9 +789,9 @@ Partial Public Class RangoEstadisticoComprasCantidad
         ' copy, so a rejected key is dropped through e.Handled below, not by changing e.KeyChar.
         OK = "/0123456789" & Chr(8) & Chr(13) & " *"
         If InStr(OK, Chr(Keyascii)) = 0 Then Keyascii = 0
-        ' Any accepted key except backspace appends "/" once the text is 2 or 5 characters long.
+        ' A digit appends "/" once the text is 2 or 5 characters long.
         ' Typing 1,5,0,3 gives "15/03".
-        If Keyascii <> 0 And Keyascii <> 8 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+        If Keyascii >= 48 And Keyascii <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
             TextBox15.AppendText("/")
         End If
         If Keyascii = 13 Then TextBox16.Focus()
@@ -811,7 +811,7 @@ Partial Public Class RangoEstadisticoComprasCantidad
 
         OK = "/0123456789" & Chr(8) & Chr(13) & " *"
         If InStr(OK, Chr(Keyascii)) = 0 Then Keyascii = 0
-        If Keyascii <> 0 And Keyascii <> 8 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
+        If Keyascii >= 48 And Keyascii <= 57 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
             TextBox16.AppendText("/")
         End If
         If Keyascii = 42 Then
