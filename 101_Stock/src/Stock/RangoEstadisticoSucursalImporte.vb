@@ -280,7 +280,7 @@ Partial Public Class RangoEstadisticoSucursalImporte
         If InStr(valores, Chr(tecla2)) = 0 Then
             tecla2 = 0
         Else
-            If tecla2 <> 8 Then
+            If tecla2 >= 48 And tecla2 <= 57 Then
                 If TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5 Then
                     TextBox15.AppendText("/")
                 End If
@@ -306,7 +306,7 @@ Partial Public Class RangoEstadisticoSucursalImporte
         If InStr(valores, Chr(tecla2)) = 0 Then
             tecla2 = 0
         Else
-            If tecla2 <> 8 Then
+            If tecla2 >= 48 And tecla2 <= 57 Then
                 If TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5 Then
                     TextBox16.AppendText("/")
                 End If
