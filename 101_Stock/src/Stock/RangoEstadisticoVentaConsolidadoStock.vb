@@ -515,7 +515,7 @@ Partial Public Class RangoEstadisticoVentaConsolidadoStock
             ' After two and after five characters a "/" is appended before the typed key, so eight
             ' digits typed in a row come out as dd/MM/yyyy. Backspace is exempt so deleting adds
             ' no slashes.
-            If tecla <> 8 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
+            If tecla >= 48 And tecla <= 57 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
                 TextBox2.AppendText("/")
             End If
             If tecla = 13 Then
@@ -540,7 +540,7 @@ Partial Public Class RangoEstadisticoVentaConsolidadoStock
             'si es un elemento inválido, eliminamos la pulsación
             tecla = 0
         Else
-            If tecla <> 8 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
+            If tecla >= 48 And tecla <= 57 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
                 TextBox13.AppendText("/")
             End If
             If tecla = 13 Then
