@@ -552,7 +552,7 @@ Partial Public Class RangoEstadisticoVentasCantidad
         Else
             ' The slash is appended before the typed key is inserted, because KeyPress fires
             ' first. Backspace is excluded so deleting never adds a slash.
-            If intkeyAscii <> 8 Then
+            If intkeyAscii >= 48 And intkeyAscii <= 57 Then
                 If TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5 Then
                     TextBox15.AppendText("/")
                 End If
@@ -574,7 +574,7 @@ Partial Public Class RangoEstadisticoVentasCantidad
         If InStr(CStr(cadena), Chr(intkeyAscii)) = False Then
             intkeyAscii = 0
         Else
-            If intkeyAscii <> 8 Then
+            If intkeyAscii >= 48 And intkeyAscii <= 57 Then
                 If TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5 Then
                     TextBox16.AppendText("/")
                 End If
