@@ -621,7 +621,7 @@ Partial Public Class RangoEstadisticoVentasConsolidado
         ' The slash is appended before the keystroke is applied, so typing past two or five
         ' characters adds the day and month separators. Backspace, Enter, a typed slash and
         ' discarded keys are exempt.
-        If car <> 8 And car <> 0 And car <> 13 And car <> 47 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+        If car >= 48 And car <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
             TextBox15.AppendText("/")
         End If
         If car = 13 Then TextBox16.Focus()
@@ -636,7 +636,7 @@ Partial Public Class RangoEstadisticoVentasConsolidado
         ok = CObj("/0123456789" & Chr(8) & Chr(13) & " *")
         If InStr(ok, Chr(car), CompareMethod.Text) = 0 Then car = 0
         ' Same input rules as the Desde date field.
-        If car <> 8 And car <> 0 And car <> 13 And car <> 47 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
+        If car >= 48 And car <= 57 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
             TextBox16.AppendText("/")
         End If
         If car = 42 Then TextBox16.Text = Now.ToShortDateString
