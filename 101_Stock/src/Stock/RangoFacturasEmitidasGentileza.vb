@@ -559,7 +559,7 @@ Partial Public Class RangoFacturasEmitidasGentileza
         Else
             ' Inserts the separators while typing. After "12", the next digit "0" first appends
             ' "/", giving "12/0". With MaxLength 10 this produces dd/MM/yyyy.
-            If (a <> 8) And (a <> 47) And (TextBox3.Text.Length = 2 Or TextBox3.Text.Length = 5) Then
+            If a >= 48 And a <= 57 And (TextBox3.Text.Length = 2 Or TextBox3.Text.Length = 5) Then
                 TextBox3.AppendText("/")
             End If
             If a = 13 Then Me.TextBox4.Focus()
@@ -577,7 +577,7 @@ Partial Public Class RangoFacturasEmitidasGentileza
         If InStr(ValidKeyChars, Chr(a)) = 0 Then
             a = 0
         Else
-            If (a <> 8) And (a <> 47) And (TextBox4.Text.Length = 2 Or TextBox4.Text.Length = 5) Then
+            If a >= 48 And a <= 57 And (TextBox4.Text.Length = 2 Or TextBox4.Text.Length = 5) Then
                 TextBox4.AppendText("/")
             End If
             If a = 13 Then Me.cmdMostrar.Focus()
