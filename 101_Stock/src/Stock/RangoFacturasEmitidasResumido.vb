@@ -579,10 +579,10 @@ Partial Public Class RangoFacturasEmitidasResumido
         If InStr(caracteres_validos, Chr(kcode)) = 0 Then
             kcode = 0
         Else
-            ' Any accepted key except Backspace and '/' appends a slash when the text is 2 or 5
-            ' characters long, and that includes Enter and '*'. Typing 1, 2, 3 gives "12/3". The slash
+            ' A digit appends a slash when the text is 2 or 5
+            ' characters long; Enter and '*' do not. Typing 1, 2, 3 gives "12/3". The slash
             ' always goes at the end, wherever the caret is.
-            If kcode <> 8 And kcode <> 47 And (TextBox3.Text.Length = 2 Or TextBox3.Text.Length = 5) Then
+            If kcode >= 48 And kcode <= 57 And (TextBox3.Text.Length = 2 Or TextBox3.Text.Length = 5) Then
                 TextBox3.AppendText("/")
             End If
             If kcode = 13 Then
@@ -606,7 +606,7 @@ Partial Public Class RangoFacturasEmitidasResumido
             kcode = 0
         Else
             ' The same slash rule as in TextBox3_KeyPress.
-            If kcode <> 8 And kcode <> 47 And (TextBox4.Text.Length = 2 Or TextBox4.Text.Length = 5) Then
+            If kcode >= 48 And kcode <= 57 And (TextBox4.Text.Length = 2 Or TextBox4.Text.Length = 5) Then
                 TextBox4.AppendText("/")
             End If
             If kcode = 13 Then
