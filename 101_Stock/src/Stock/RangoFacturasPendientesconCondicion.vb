@@ -406,7 +406,7 @@ Partial Public Class RangoFacturasPendientesconCondicion
             ' Adds separators while typing: at lengths 2 and 5 a '/' is appended before the key,
             ' so typing 01020 yields "01/02/0". Backspace is excluded so deleting back to those
             ' lengths adds no extra '/'.
-            If KeyAscii <> 8 And KeyAscii <> 47 And (TextBox3.Text.Length = 2 Or TextBox3.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox3.Text.Length = 2 Or TextBox3.Text.Length = 5) Then
                 TextBox3.AppendText("/")
             End If
             If KeyAscii = 13 Then
@@ -432,7 +432,7 @@ Partial Public Class RangoFacturasPendientesconCondicion
             KeyAscii = 0
         Else
 
-            If KeyAscii <> 8 And KeyAscii <> 47 And (TextBox4.Text.Length = 2 Or TextBox4.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox4.Text.Length = 2 Or TextBox4.Text.Length = 5) Then
                 TextBox4.AppendText("/")
             End If
 
