@@ -456,7 +456,7 @@ Partial Public Class RangoMovimientoAjustes
             ' the dd/mm/yyyy layout: after two digits such as 12, the next digit yields "12/" plus
             ' that digit, and the same happens after "12/34". Backspace skips this so the user can
             ' delete past a slash. MaxLength 10 fits that layout exactly.
-            If Not KeyAscii = 8 And Not KeyAscii = 47 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
                 TextBox15.AppendText("/")
             End If
 
@@ -476,7 +476,7 @@ Partial Public Class RangoMovimientoAjustes
         If InStr(sPermitidos, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
-            If Not KeyAscii = 8 And Not KeyAscii = 47 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
                 TextBox16.AppendText("/")
             End If
 
