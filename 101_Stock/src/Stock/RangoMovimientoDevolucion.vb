@@ -501,7 +501,7 @@ Partial Public Class RangoMovimientoDevolucion
         Else
             ' A "/" is appended before the typed character when the text is 2 or 5 long. Typing
             ' 01012024 gives "01/01/2024".
-            If Tecla <> 8 And Tecla <> 47 And (TextBox15.Text.Length() = 2 Or TextBox15.Text.Length() = 5) Then
+            If Tecla >= 48 And Tecla <= 57 And (TextBox15.Text.Length() = 2 Or TextBox15.Text.Length() = 5) Then
                 TextBox15.AppendText("/")
             End If
             If Tecla = 13 Then
@@ -518,7 +518,7 @@ Partial Public Class RangoMovimientoDevolucion
         If InStr(ValidaNumeros, Chr(Tecla)) = 0 Then
             Tecla = 0
         Else
-            If Tecla <> 8 And Tecla <> 47 And (TextBox16.Text.Length() = 2 Or TextBox16.Text.Length() = 5) Then
+            If Tecla >= 48 And Tecla <= 57 And (TextBox16.Text.Length() = 2 Or TextBox16.Text.Length() = 5) Then
                 TextBox16.AppendText("/")
             End If
             If Tecla = 13 Then
