@@ -540,7 +540,7 @@ Partial Public Class RangoMovimientoDevolucionCompras
             ' A slash is inserted once the box holds 2 or 5 characters, before the typed character
             ' is added. Example: with "01" typed, pressing "0" leaves "01/0". Backspace and a typed slash skip
             ' this.
-            If keyascii <> 8 And keyascii <> 47 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+            If keyascii >= 48 And keyascii <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
                 TextBox15.AppendText("/")
             End If
             If keyascii = 13 Then
@@ -569,7 +569,7 @@ Partial Public Class RangoMovimientoDevolucionCompras
             keyascii = 0
         Else
             ' Same automatic slashes as the From date.
-            If keyascii <> 8 And keyascii <> 47 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
+            If keyascii >= 48 And keyascii <= 57 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
                 TextBox16.AppendText("/")
             End If
             If keyascii = 13 Then
