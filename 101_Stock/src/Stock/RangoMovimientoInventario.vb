@@ -443,7 +443,7 @@ Partial Public Class RangoMovimientoInventario
         ' or 5 characters long, giving groups of two, two and four digits: after "12", the next
         ' digit produces "12/" followed by that digit. Backspace is excluded so deleting back to
         ' length 2 does not add a slash again.
-        If Not key = 8 And Not key = 47 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+        If key >= 48 And key <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
             TextBox15.AppendText("/")
         End If
 
@@ -469,7 +469,7 @@ Partial Public Class RangoMovimientoInventario
             key = 0
         End If
 
-        If Not key = 8 And Not key = 47 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
+        If key >= 48 And key <= 57 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
             TextBox16.AppendText("/")
         End If
 
