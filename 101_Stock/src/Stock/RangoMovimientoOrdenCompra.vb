@@ -457,7 +457,7 @@ Partial Public Class RangoMovimientoOrdenCompra
         If InStr(CType(ValidChars, String), Chr(KeyAscii), CompareMethod.Text) = 0 Then
             KeyAscii = 0
         End If
-        If KeyAscii <> 8 And KeyAscii <> 47 Then       '¿La tecla presionada no es la tecla borrar?
+        If KeyAscii >= 48 And KeyAscii <= 57 Then       '¿La tecla presionada no es la tecla borrar?
             If (TextBox15.Text.Length = 2) Or (TextBox15.Text.Length = 5) Then
                 TextBox15.AppendText("/") 'Adiciona el delimitador
             End If
@@ -476,7 +476,7 @@ Partial Public Class RangoMovimientoOrdenCompra
         If InStr(CType(ValidChars, String), Chr(KeyAscii), CompareMethod.Text) = 0 Then
             KeyAscii = 0
         End If
-        If KeyAscii <> 8 And KeyAscii <> 47 Then       '¿La tecla presionada no es la tecla borrar?
+        If KeyAscii >= 48 And KeyAscii <= 57 Then       '¿La tecla presionada no es la tecla borrar?
             If (TextBox16.Text.Length = 2) Or (TextBox16.Text.Length = 5) Then
                 TextBox16.AppendText("/") 'Adiciona el delimitador
             End If
