@@ -447,12 +447,12 @@ Partial Public Class RangoMovimientoPedidoImportacion
         If InStr(Letras, Chr(tecla), CompareMethod.Text) = 0 Then
             tecla = 0
         End If
-        ' At length 2 or 5, any key other than backspace or a slash first appends "/", even a key that is
-        ' rejected above. Digits typed in a row therefore come out as two digits, slash, two
+        ' At length 2 or 5, a digit first appends "/"; other keys, and keys
+        ' rejected above, do not. Digits typed in a row therefore come out as two digits, slash, two
         ' digits, slash, then the rest, within MaxLength 10. Example: after "01", typing "0" gives
         ' "01/0".
         If TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5 Then
-            If tecla <> 8 And tecla <> 47 Then  'RETROCESO
+            If tecla >= 48 And tecla <= 57 Then  'RETROCESO
                 TextBox15.AppendText("/")
             End If
         End If
@@ -472,7 +472,7 @@ Partial Public Class RangoMovimientoPedidoImportacion
             tecla = 0
         End If
         If TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5 Then
-            If tecla <> 8 And tecla <> 47 Then  'RETROCESO
+            If tecla >= 48 And tecla <= 57 Then  'RETROCESO
                 TextBox16.AppendText("/")
             End If
         End If
