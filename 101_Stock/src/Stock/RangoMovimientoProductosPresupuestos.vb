@@ -516,7 +516,7 @@ Partial Public Class RangoMovimientoProductosPresupuestos
         Else
             ' A slash is added before the third and sixth characters, so typing 0, 5 and then 1
             ' gives "05/1". Backspace is excluded so that deleting does not add slashes back.
-            If tecla <> 8 And tecla <> 47 Then 'Borrar para atras
+            If tecla >= 48 And tecla <= 57 Then 'Borrar para atras
                 If TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5 Then TextBox2.AppendText("/")
             End If
             If tecla = 13 Then
@@ -539,7 +539,7 @@ Partial Public Class RangoMovimientoProductosPresupuestos
         If InStr(Caracteres, Chr(tecla)) = 0 Then
             tecla = 0
         Else
-            If tecla <> 8 And tecla <> 47 Then 'Borrar para atras
+            If tecla >= 48 And tecla <= 57 Then 'Borrar para atras
                 If TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5 Then TextBox13.AppendText("/")
             End If
             If tecla = 13 Then
