@@ -429,7 +429,7 @@ Partial Public Class RangoMovimientoRecepcion
         Else
             ' The slash is added before the typed key lands, so typing 01022024 yields 01/02/2024
             ' within MaxLength 10. Backspace never adds one.
-            If Not (KeyAscii = 8) And Not (KeyAscii = 47) And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
                 Me.TextBox15.AppendText("/")
             End If
             If KeyAscii = 13 Then
@@ -454,7 +454,7 @@ Partial Public Class RangoMovimientoRecepcion
         If InStr(strValid, Chr(KeyAscii), CompareMethod.Text) = 0 Then
             KeyAscii = 0
         Else
-            If Not (KeyAscii = 8) And Not (KeyAscii = 47) And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
                 Me.TextBox16.AppendText("/")
             End If
             If KeyAscii = 13 Then
