@@ -394,7 +394,7 @@ Partial Public Class RangoMovimientoVentas
         If InStr(lista, Chr(tecla)) = 0 Then
             tecla = 0
         End If
-        If tecla <> 8 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) And e.KeyChar <> "/" Then
+        If tecla >= 48 And tecla <= 57 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
             TextBox2.AppendText("/")
         End If
         If tecla = 13 Then
@@ -421,7 +421,7 @@ Partial Public Class RangoMovimientoVentas
         If InStr(lista, Chr(tecla)) = 0 Then
             tecla = 0
         End If
-        If tecla <> 8 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) And e.KeyChar <> "/" Then
+        If tecla >= 48 And tecla <= 57 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
             TextBox13.AppendText("/")
         End If
         If tecla = 13 Then
