@@ -524,7 +524,7 @@ Partial Public Class RangoMovimientosExtraordinarios
         End If
         ' A slash is added when two or five characters are present. "25" then "1" reads "25/1",
         ' and "25/12" then "2" reads "25/12/2".
-        If teclapresionada <> 8 And teclapresionada <> 47 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+        If teclapresionada >= 48 And teclapresionada <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
             TextBox15.AppendText("/")
         End If
         If teclapresionada = 13 Then
@@ -546,7 +546,7 @@ Partial Public Class RangoMovimientosExtraordinarios
         If InStr(strfecha, Chr(teclapresionada)) = 0 Then
             teclapresionada = 0
         End If
-        If teclapresionada <> 8 And teclapresionada <> 47 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
+        If teclapresionada >= 48 And teclapresionada <= 57 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
             TextBox16.AppendText("/")
         End If
         If teclapresionada = 13 Then
