@@ -578,7 +578,7 @@ Partial Public Class RangoPedidosporArticulo
             vKey = 0
         Else
             'cuando ingresa la barra / se completan los dos ceros
-            If vKey <> 8 And vKey <> 47 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
+            If vKey >= 48 And vKey <= 57 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
                 ' A key typed after the second or fifth character first gets a slash appended, so
                 ' typing 0, 5, 0, 3 gives "05/03". Backspace and '/' are left alone.
                 TextBox2.AppendText("/")
@@ -609,7 +609,7 @@ Partial Public Class RangoPedidosporArticulo
             vKey = 0
         Else
             'cuando ingresa la barra / se completan los dos ceros
-            If vKey <> 8 And vKey <> 47 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
+            If vKey >= 48 And vKey <= 57 And (TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5) Then
                 TextBox13.AppendText("/")
             End If
             If vKey = 13 Then
