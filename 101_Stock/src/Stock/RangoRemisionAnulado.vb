@@ -490,7 +490,7 @@ Partial Public Class RangoRemisionAnulado
         Else
             ' Inserts '/' after the day and after the month. For example, after "01" the next
             ' digit gives "01/" plus that digit, so typing 8 digits fills dd/MM/yyyy.
-            If KeyAscii <> 8 And KeyAscii <> 47 And (Me.TextBox3.Text.Length = 2 Or Me.TextBox3.Text.Length = 5) Then TextBox3.AppendText("/")
+            If KeyAscii >= 48 And KeyAscii <= 57 And (Me.TextBox3.Text.Length = 2 Or Me.TextBox3.Text.Length = 5) Then TextBox3.AppendText("/")
             If KeyAscii = 13 Then
                 Me.TextBox4.Focus()
             End If
@@ -513,7 +513,7 @@ Partial Public Class RangoRemisionAnulado
             KeyAscii = 0
         Else
             ' Same slash insertion as TextBox3, for the Hasta date.
-            If KeyAscii <> 8 And KeyAscii <> 47 And (Me.TextBox4.Text.Length = 2 Or Me.TextBox4.Text.Length = 5) Then TextBox4.AppendText("/")
+            If KeyAscii >= 48 And KeyAscii <= 57 And (Me.TextBox4.Text.Length = 2 Or Me.TextBox4.Text.Length = 5) Then TextBox4.AppendText("/")
             If KeyAscii = 13 Then
                 ' Enter leaves the ring here and goes to ComboBox1, then on to cmdMostrar.
                 Me.ComboBox1.Focus()
