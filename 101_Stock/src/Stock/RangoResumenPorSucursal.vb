@@ -330,10 +330,10 @@ Partial Public Class RangoResumenPorSucursal
         If InStr(chars, Chr(tecla)) = 0 Then
             tecla = 0
         Else
-            ' A slash is added when the text is 2 or 5 characters long, before any key except
-            ' Backspace and '/'. Typing 0,5,0 gives "05/0". Enter and '*' at those lengths also trigger
+            ' A slash is added when the text is 2 or 5 characters long, before a digit.
+            ' Typing 0,5,0 gives "05/0". Enter and '*' at those lengths do not trigger
             ' it.
-            If tecla <> 8 And tecla <> 47 And (TextBox1.Text.Length = 2 Or TextBox1.Text.Length = 5) Then
+            If tecla >= 48 And tecla <= 57 And (TextBox1.Text.Length = 2 Or TextBox1.Text.Length = 5) Then
                 TextBox1.AppendText("/")
             End If
             If tecla = 13 Then
@@ -357,7 +357,7 @@ Partial Public Class RangoResumenPorSucursal
         If InStr(chars, Chr(tecla)) = 0 Then
             tecla = 0
         Else
-            If tecla <> 8 And tecla <> 47 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
+            If tecla >= 48 And tecla <= 57 And (TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5) Then
                 TextBox2.AppendText("/")
             End If
             If tecla = 13 Then
