@@ -245,7 +245,7 @@ Partial Public Class ReciboMercaderiaRemisionCompras
 
         Dim Key As Short = Asc(e.KeyChar)
 
-        If Key <> 8 Then
+        If Key >= 48 And Key <= 57 Then
 
             ' This date mask adds '/' when the text is 2 or 5 characters long, before the typed
             ' character lands, so typing 01022024 gives 01/02/2024. Backspace is excluded so
