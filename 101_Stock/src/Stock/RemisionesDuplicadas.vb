@@ -504,7 +504,7 @@ Partial Public Class RemisionesDuplicadas
         If InStr(strValidos, Chr(keyAscii), vbTextCompare) = 0 Then
             keyAscii = 0
         Else
-            If keyAscii <> 8 Then
+            If keyAscii >= 48 And keyAscii <= 57 Then
                 ' The slash goes in before the typed character once the text has 2 or 5
                 ' characters, so typing eight digits gives dd/mm/yyyy.
                 If TextBox2.Text.Length = 2 Or TextBox2.Text.Length = 5 Then
@@ -534,7 +534,7 @@ Partial Public Class RemisionesDuplicadas
 
             keyAscii = 0
         End If
-        If keyAscii <> 8 Then
+        If keyAscii >= 48 And keyAscii <= 57 Then
             If TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5 Then
                 TextBox13.AppendText("/")
             End If
