@@ -485,7 +485,7 @@ Partial Public Class ResumenReferencia
             KeyAscii = 0
         Else
 
-            If KeyAscii <> Keys.Back And KeyAscii <> 47 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
                 TextBox15.AppendText("/")
             End If
             If KeyAscii = 13 Then
@@ -509,7 +509,7 @@ Partial Public Class ResumenReferencia
             KeyAscii = 0
         Else
             ' Same slash insertion as TextBox15. Enter here moves focus to the Mostrar button.
-            If KeyAscii <> Keys.Back And KeyAscii <> 47 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then
                 TextBox16.AppendText("/")
             End If
             If KeyAscii = 13 Then
