@@ -375,9 +375,9 @@ Partial Public Class ResumenSaldoOrdenesProduccion
         Dim FechaValida = "/0123456789" & Chr(8) & Chr(13) & " " & "*"
         If InStr(FechaValida, Chr(ascii)) = 0 Then ascii = 0
         ' The slash is appended before the typed character is inserted. For example, with "01" in
-        ' the box, typing "0" gives "01/0", and at length 5 the same happens again. It also fires
+        ' the box, typing "0" gives "01/0", and at length 5 the same happens again. It does not fire
         ' for Enter and "*".
-        If ascii <> 8 And ascii <> 0 And ascii <> 47 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then TextBox15.AppendText("/")
+        If ascii >= 48 And ascii <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then TextBox15.AppendText("/")
         If ascii = 13 Then TextBox16.Focus()
         ' "*" fills in today's short date.
         If ascii = 42 Then
@@ -390,7 +390,7 @@ Partial Public Class ResumenSaldoOrdenesProduccion
         Dim ascii As Short = Asc(e.KeyChar)
         Dim FechaValida = "/0123456789" & Chr(8) & Chr(13) & " " & "*"
         If InStr(FechaValida, Chr(ascii)) = 0 Then ascii = 0
-        If ascii <> 8 And ascii <> 0 And ascii <> 47 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then TextBox16.AppendText("/")
+        If ascii >= 48 And ascii <= 57 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then TextBox16.AppendText("/")
         If ascii = 13 Then cmdMostrar.Focus()
         If ascii = 42 Then
             TextBox16.Text = Now().ToShortDateString
