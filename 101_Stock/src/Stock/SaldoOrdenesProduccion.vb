@@ -361,9 +361,9 @@ Partial Public Class SaldoOrdenesProduccion
         ' swallowed below.
         Dim loqueva As Object = "/0123456789" & Chr(8) & Chr(13) & " " & Chr(42)
         If InStr(loqueva, Chr(Tecla)) = 0 Then Tecla = 0
-        ' A slash is inserted automatically after the second and fifth character, unless the key
-        ' is backspace. Typing 12032024 gives 12/03/2024, which fits MaxLength 10.
-        If Tecla <> 8 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then TextBox15.AppendText("/")
+        ' A slash is inserted automatically after the second and fifth character, when the key
+        ' is a digit. Typing 12032024 gives 12/03/2024, which fits MaxLength 10.
+        If Tecla >= 48 And Tecla <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then TextBox15.AppendText("/")
         If Tecla = Keys.Enter Then TextBox16.Focus()
         ' '*' (character 42) replaces the text with today's date.
         If Tecla = 42 Then
@@ -378,7 +378,7 @@ Partial Public Class SaldoOrdenesProduccion
         Dim Tecla As Short = Asc(e.KeyChar)
         Dim loqueva As Object = "/0123456789" & Chr(8) & Chr(13) & " " & Chr(42)
         If InStr(loqueva, Chr(Tecla)) = 0 Then Tecla = 0
-        If Tecla <> 8 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then TextBox16.AppendText("/")
+        If Tecla >= 48 And Tecla <= 57 And (TextBox16.Text.Length = 2 Or TextBox16.Text.Length = 5) Then TextBox16.AppendText("/")
         If Tecla = Keys.Enter Then cmdMostrar.Focus()
         If Tecla = 42 Then
             TextBox16.Text = Now.ToShortDateString
