@@ -433,7 +433,7 @@ Partial Public Class Transferencia
         ' Consulta si presiona ENTER
         Dim limite As Int16
         limite = Asc(e.KeyChar)
-        If limite <> 8 Then
+        If limite >= 48 And limite <= 57 Then
             If TextBox13.Text.Length = 2 Or TextBox13.Text.Length = 5 Then
                 TextBox13.AppendText("/")
             End If
