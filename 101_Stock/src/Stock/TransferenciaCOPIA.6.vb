@@ -156,9 +156,9 @@ Partial Public Class TransferenciaCOPIA
 
     Private Sub TextBox5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
         Dim Ascci_Key As Short = Asc(e.KeyChar)
-        If Ascci_Key <> 8 Then
+        If Ascci_Key >= 48 And Ascci_Key <= 57 Then
             If TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5 Then
-                ' Any key except backspace, including Enter, appends a slash once the text is 2 or
+                ' A digit, not Enter or backspace, appends a slash once the text is 2 or
                 ' 5 characters long, building dd/mm/yyyy as the user types, e.g. "12" then "0"
                 ' gives "12/0". The slash always goes at the end of the text, wherever the caret
                 ' is.
