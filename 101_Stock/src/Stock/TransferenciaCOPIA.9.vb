@@ -107,7 +107,7 @@ Partial Public Class TransferenciaCOPIA
         codigoCaracter = Asc(e.KeyChar)
 
         ' Backspace (8) is excluded so deleting text never adds a separator.
-        If codigoCaracter <> 8 Then
+        If codigoCaracter >= 48 And codigoCaracter <= 57 Then
             If (TextBox12.Text.Length = 2 Or TextBox12.Text.Length = 5) Then
                 TextBox12.AppendText("/")
             End If
