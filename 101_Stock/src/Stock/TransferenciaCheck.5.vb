@@ -76,7 +76,7 @@ Partial Public Class TransferenciaCheck
         Dim cod As Short
 
         cod = Asc(e.KeyChar)     'le almacena el codigo ascii
-        If cod <> 8 Then
+        If cod >= 48 And cod <= 57 Then
             If TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5 Then
                 TextBox5.AppendText("/")
             End If
