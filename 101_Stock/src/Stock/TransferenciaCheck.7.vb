@@ -542,7 +542,7 @@ Partial Public Class TransferenciaCheck
 
     Private Sub TextBox12_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox12.KeyPress
         Dim keyascii As Short = Asc(e.KeyChar)
-        If keyascii <> 8 Then
+        If keyascii >= 48 And keyascii <= 57 Then
             ' A slash is appended before the typed character once two or five characters are
             ' present. For example, typing 1, 2, 0 gives "12/0". Backspace is excluded so deleting
             ' does not add slashes back.
