@@ -548,9 +548,9 @@ Partial Public Class VentaUnif2022
     Private Sub TextBox5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtFechaVenta.KeyPress
         Dim KeySave As Short
         KeySave = Asc(e.KeyChar)
-        ' A slash is appended automatically after the second and fifth characters unless the key
-        ' is backspace. Text "12" plus a digit becomes "12/" followed by that digit.
-        If (KeySave <> 8) And (TxtFechaVenta.Text.Length = 2 Or TxtFechaVenta.Text.Length = 5) Then TxtFechaVenta.AppendText("/")
+        ' A slash is appended automatically after the second and fifth characters when the key
+        ' is a digit. Text "12" plus a digit becomes "12/" followed by that digit.
+        If KeySave >= 48 And KeySave <= 57 And (TxtFechaVenta.Text.Length = 2 Or TxtFechaVenta.Text.Length = 5) Then TxtFechaVenta.AppendText("/")
         If KeySave = 13 Then
             TxtPresupuesto.Focus()
         End If
