@@ -589,7 +589,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         Dim KeyAscii As Short = Strings.Asc(e.KeyChar)
         ' Adds a slash after the day and month digits. For example, typing "2", "5", "1" gives
         ' "25/1". Backspace (8) is excluded so deleting back over a slash does not add it again.
-        If (KeyAscii <> 8) And (TxtFechaVenta.Text.Length = 2 Or TxtFechaVenta.Text.Length = 5) Then
+        If KeyAscii >= 48 And KeyAscii <= 57 And (TxtFechaVenta.Text.Length = 2 Or TxtFechaVenta.Text.Length = 5) Then
             TxtFechaVenta.AppendText("/")
         End If
 
