@@ -93,7 +93,7 @@ Partial Public Class VentasActivoFijoFE
 
     Private Sub TextBox5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
         Dim tecla As Short = Asc(e.KeyChar)
-        If Not tecla = Keys.Back And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
+        If tecla >= 48 And tecla <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
         If tecla = 13 Then TextBox2.Focus()
         If tecla = 0 Then e.Handled = True
     End Sub
