@@ -427,7 +427,7 @@ Partial Public Class VentasCaja
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         ' KeyPress runs before the typed character is inserted, so '/' is added after the 2nd and
         ' 5th characters, giving nn/nn/nnnn. Backspace (8) is left out so deleting adds no slash.
-        If KeyAscii <> 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             If TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5 Then
                 TextBox5.AppendText("/")
             End If
