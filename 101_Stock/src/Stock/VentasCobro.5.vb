@@ -124,7 +124,7 @@ Partial Public Class VentasCobro
         keyascii = CShort(Asc(e.KeyChar))
 
 
-        If keyascii <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        If keyascii >= 48 And keyascii <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
 
             TextBox5.AppendText("/")
 
