@@ -575,7 +575,7 @@ Partial Public Class VentasFarmacia
         ' Appends "/" when the text reaches 2 or 5 characters, building dd/mm/yyyy. For example,
         ' "12" plus "0" gives "12/0". Backspace (8) is excluded so deleting does not add slashes
         ' back.
-        If Key <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        If Key >= 48 And Key <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
             TextBox5.AppendText("/")
         End If
         If Key = 13 Then
