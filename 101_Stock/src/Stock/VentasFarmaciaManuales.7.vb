@@ -611,7 +611,7 @@ Partial Public Class VentasFarmaciaManuales
 
         ' A slash is added after the day and after the month: "25" becomes "25/", "25/12" becomes
         ' "25/12/", giving dd/mm/yyyy. Backspace is skipped so deleting does not add one back.
-        If Asci <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        If Asci >= 48 And Asci <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
             TextBox5.AppendText("/")
         End If
 
