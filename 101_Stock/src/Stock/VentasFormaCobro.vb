@@ -169,10 +169,10 @@ Partial Public Class VentasFormaCobro
         If InStr(StringValor, Chr(keyAscii)) = 0 Then
             keyAscii = 0
         Else
-            If keyAscii <> 8 Then
+            If keyAscii >= 48 And keyAscii <= 57 Then
                 ' The length is checked before the typed key is inserted, so a slash follows the
-                ' second and fifth characters: typing 1, 5, 0 gives "15/0". Any accepted key
-                ' except backspace triggers it, Enter and * included.
+                ' second and fifth characters: typing 1, 5, 0 gives "15/0". Only a digit
+                ' triggers it; Enter, * and backspace do not.
                 If TextBox28.Text.Length = 2 Or TextBox28.Text.Length = 5 Then
                     TextBox28.AppendText("/")
                 End If
