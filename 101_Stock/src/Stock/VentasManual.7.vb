@@ -495,7 +495,7 @@ Partial Public Class VentasManual
         ' KeyPress runs before the key is inserted, so the slash lands before the typed character.
         ' "12" plus "0" gives "12/0", and "12/05" plus "2" gives "12/05/2". Backspace never adds a
         ' slash.
-        If Not (KeyAscii = Keys.Back) And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
             TextBox5.AppendText("/")
         End If
         If (KeyAscii = Keys.Enter) Then
