@@ -558,9 +558,9 @@ Partial Public Class VentasMayorista
     Private Sub TextBox5_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox5.KeyPress
         Dim ConvText As Short = Asc(e.KeyChar)
         ' Builds the date mask while typing: the slash is appended before the third and sixth
-        ' characters, so typing 01022024 yields 01/02/2024. Any key but backspace adds it, Enter
-        ' included; backspace never re-adds a slash.
-        If ConvText <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        ' characters, so typing 01022024 yields 01/02/2024. Only a digit adds it, not Enter;
+        ' backspace never re-adds a slash.
+        If ConvText >= 48 And ConvText <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
             TextBox5.AppendText("/")
         End If
         If ConvText = 13 Then  'tecla enter
