@@ -423,9 +423,9 @@ Partial Public Class VentasNetas
 
     Private Sub TextBox5_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
         Dim keyascii As Short = CShort(Asc(e.KeyChar))
-        ' Inserts "/" before the typed character at lengths 2 and 5, except for backspace. After
+        ' Inserts "/" before the typed character at lengths 2 and 5, before a digit only. After
         ' "12", typing "3" gives "12/3", and after "12/34", typing "5" gives "12/34/5".
-        If keyascii <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        If keyascii >= 48 And keyascii <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
             TextBox5.AppendText("/")
         End If
         If keyascii = 13 Then
