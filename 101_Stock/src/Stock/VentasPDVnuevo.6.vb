@@ -575,9 +575,9 @@ Partial Public Class VentasPDVnuevo
 
     Private Sub TextBox5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
         Dim nAscii As Short = Asc(e.KeyChar)
-        ' Before any key other than Backspace, a slash is added after two and five characters, so
+        ' Before a digit, a slash is added after two and five characters, so
         ' typed digits take an NN/NN/NNNN shape.
-        If nAscii <> Windows.Forms.Keys.Back Then If (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
+        If nAscii >= 48 And nAscii <= 57 Then If (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
         If nAscii = System.Windows.Forms.Keys.Enter Then
             TextBox24.Focus()
         End If
