@@ -812,10 +812,10 @@ Partial Public Class VentasPorLocal
         If InStr(validos, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
-            ' A slash is appended when the text is 2 or 5 characters long and the key is not
-            ' Backspace. Typing 1, 2, 3 therefore gives "12/3", and with MaxLength 10 the box
+            ' A slash is appended when the text is 2 or 5 characters long and the key is a
+            ' digit. Typing 1, 2, 3 therefore gives "12/3", and with MaxLength 10 the box
             ' fills to a dd/mm/yyyy shape.
-            If Not (KeyAscii = 8) And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
                 TextBox15.AppendText("/")
             End If
             If KeyAscii = 13 Then TextBox5.Focus()
@@ -852,7 +852,7 @@ Partial Public Class VentasPorLocal
         If InStr(validos, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
-            If Not (KeyAscii = 8) And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
                 TextBox5.AppendText("/")
             End If
             ' Enter on the last date box moves to the Mostrar button, ending the Enter chain.
