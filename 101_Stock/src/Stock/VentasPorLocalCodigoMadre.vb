@@ -1010,7 +1010,7 @@ Partial Public Class VentasPorLocalCodigoMadre
         ' InStr returns 0 when the character is not in the list.
         If InStr(ValidKeys, Chr(tecla)) = 0 Then
             tecla = 0
-        ElseIf tecla <> Keys.Back And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
+        ElseIf tecla >= 48 And tecla <= 57 And (TextBox15.Text.Length = 2 Or TextBox15.Text.Length = 5) Then
             TextBox15.AppendText("/")
         End If
         If tecla = Keys.Enter Then
@@ -1071,7 +1071,7 @@ Partial Public Class VentasPorLocalCodigoMadre
         Dim ValidKeys = "/0123456789*" & Chr(Keys.Back) & Chr(Keys.Enter) & " "
         If InStr(ValidKeys, Chr(tecla)) = 0 Then
             tecla = 0
-        ElseIf tecla <> Keys.Back And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        ElseIf tecla >= 48 And tecla <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
             TextBox5.AppendText("/")
         End If
         If tecla = Keys.Enter Then
