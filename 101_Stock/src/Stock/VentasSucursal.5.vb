@@ -553,10 +553,10 @@ Partial Public Class VentasSucursal
 
     Private Sub TextBox5_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
-        If Not KeyAscii = 8 Then
+        If KeyAscii >= 48 And KeyAscii <= 57 Then
             ' The slash is added before the typed character goes in, when the text is 2 or 5 long,
-            ' so typing 01122 gives 01/12/2. Every key except Backspace triggers it, Enter
-            ' included.
+            ' so typing 01122 gives 01/12/2. Only a digit triggers it, not Enter
+            ' or Backspace.
             If TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5 Then
                 TextBox5.AppendText("/")
             End If
