@@ -475,7 +475,7 @@ Partial Public Class VentasTigre
         intkey = Asc(e.KeyChar)
         ' The slash is appended before the typed character lands, so "12" followed by 5 gives
         ' "12/5". The same happens at length 5. Backspace (8) never adds a slash.
-        If intkey <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
+        If intkey >= 48 And intkey <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then
             TextBox5.AppendText("/")
         End If
         If intkey = 13 Then TextBox2.Focus()
