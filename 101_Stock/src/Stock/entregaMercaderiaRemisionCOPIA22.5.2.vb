@@ -477,8 +477,8 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
         Dim KeyAscii As Short = Asc(e.KeyChar)
         ' This builds the separators of a dd/mm/yyyy date. With "15" typed, the next key first
         ' appends "/" and then lands after it, giving "15/0". The same happens at length 5.
-        ' Backspace never triggers it, and no key is swallowed here.
-        If KeyAscii <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
+        ' Only a digit triggers it, and no key is swallowed here.
+        If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
         If KeyAscii = 13 Then TextBox6.Focus()
         If KeyAscii = 0 Then
             e.Handled = True
