@@ -536,8 +536,8 @@ Partial Public Class VentasLX
         Dim Key As Short = Asc(e.KeyChar)
         ' KeyPress runs before the typed character is inserted, so the slash lands ahead of it.
         ' With "25" in the box, typing 1 gives "25/1", and at "25/12" the next digit gives
-        ' "25/12/2". Only Backspace (8) is exempt, so Enter also appends a slash at those lengths.
-        If Key <> 8 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
+        ' "25/12/2". Only a digit (48-57) appends it, so Enter adds no slash at those lengths.
+        If Key >= 48 And Key <= 57 And (TextBox5.Text.Length = 2 Or TextBox5.Text.Length = 5) Then TextBox5.AppendText("/")
         If Key = 13 Then TextBox24.Focus()
         If Key = 0 Then e.Handled = True 'BORRAR CARACTERES INVALIDOS
     End Sub
