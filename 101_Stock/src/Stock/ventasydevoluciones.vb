@@ -576,7 +576,7 @@ Partial Public Class ventasydevoluciones
         ' Inserts the separators for dd/mm/yyyy. At lengths 2 and 5 a slash is appended before the
         ' key lands, so typing 0503 gives 05/03, and the next digit gets another slash first. A
         ' typed / at those positions is not doubled.
-        If k <> 8 And k <> 0 And k <> 13 And (txtdesdefaecha.Text.Length = 2 Or txtdesdefaecha.Text.Length = 5) And e.KeyChar <> "/" Then
+        If k >= 48 And k <= 57 And (txtdesdefaecha.Text.Length = 2 Or txtdesdefaecha.Text.Length = 5) Then
             txtdesdefaecha.AppendText("/")
         End If
         If k = 13 Then
@@ -1104,7 +1104,7 @@ Partial Public Class ventasydevoluciones
         k = Asc(e.KeyChar)
         Cadena_T = "/0123456789" & Chr(8) & Chr(13) & " " & Chr(42)
         If InStr(Cadena_T, Chr(k), vbTextCompare) = 0 Then k = 0
-        If k <> 8 And k <> 0 And k <> 13 And (txtfechahasta.Text.Length = 2 Or txtfechahasta.Text.Length = 5) And e.KeyChar <> "/" Then
+        If k >= 48 And k <= 57 And (txtfechahasta.Text.Length = 2 Or txtfechahasta.Text.Length = 5) Then
             txtfechahasta.AppendText("/")
         End If
         If k = 13 Then
