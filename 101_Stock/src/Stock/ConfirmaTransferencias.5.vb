@@ -385,7 +385,7 @@ Partial Public Class ConfirmaTransferencias
             End If
 
 
-            If Not IsDate(Fecha1.FechaCadena) Then
+            If Not IsDate(Fecha3.FechaCadena) Then
                 Fecha3.Focus()
                 Exit Sub
             End If
