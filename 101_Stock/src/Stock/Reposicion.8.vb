@@ -44,7 +44,7 @@ Partial Public Class Reposicion
                 Fecha3.Focus()
                 Exit Sub
             End If
-            If IsDate(Fecha1.FechaCadena) = False Then
+            If IsDate(Fecha3.FechaCadena) = False Then
                 Fecha3.Focus()
             Else
                 If Fecha3.FechaDate < Fecha1.FechaDate Then
