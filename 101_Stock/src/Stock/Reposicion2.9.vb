@@ -309,7 +309,7 @@ Partial Public Class Reposicion2
                 Fecha3.Focus()
                 Exit Sub
             End If
-            If Not IsDate(Fecha1.FechaCadena()) Then
+            If Not IsDate(Fecha3.FechaCadena()) Then
                 Fecha3.Focus()
             Else
                 If Fecha3.FechaDate() < Fecha1.FechaDate() Then
