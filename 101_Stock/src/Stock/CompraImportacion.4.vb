@@ -94,7 +94,7 @@ Partial Public Class CompraImportacion
         If InStr(nops, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
-            If KeyAscii = Keys.Back = False And (TextBox28.Text.Length = 2 Or TextBox28.Text.Length = 5) Then TextBox28.AppendText("/")
+            If KeyAscii >= 48 And KeyAscii <= 57 And (TextBox28.Text.Length = 2 Or TextBox28.Text.Length = 5) Then TextBox28.AppendText("/")
             Select Case KeyAscii
                 Case Keys.Return
                     TabControl1.SelectedTab = TabPage2
