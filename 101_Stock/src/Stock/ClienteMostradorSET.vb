@@ -126,11 +126,11 @@ Partial Public Class ClienteMostradorSET
                         elemento.Attributes.GetNamedItem("value").Value = "0"
                     End If
                 End If
-                If elemento.Attributes.GetNamedItem("key").Value = "VentasColor1" Then
-                    elemento.Attributes.GetNamedItem("value").Value = Me.Color1
+                If elemento.Attributes.GetNamedItem("key").Value = "ClientesMostradorColor1" Then
+                    elemento.Attributes.GetNamedItem("value").Value = Me.TopLeftColor.Color.Name.ToString
                 End If
-                If elemento.Attributes.GetNamedItem("key").Value = "VentasColor2" Then
-                    elemento.Attributes.GetNamedItem("value").Value = Me.Color2
+                If elemento.Attributes.GetNamedItem("key").Value = "ClientesMostradorColor2" Then
+                    elemento.Attributes.GetNamedItem("value").Value = Me.BottomRightColor.Color.Name.ToString
                 End If
             End If
         End While
