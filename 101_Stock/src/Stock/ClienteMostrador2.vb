@@ -87,8 +87,8 @@ Partial Public Class ClienteMostrador2
                 If oNode.Attributes.GetNamedItem("key").Value = "ClientesMostrador" Then
                     If Me.WindowState = FormWindowState.Maximized Then oNode.Attributes.GetNamedItem("value").Value = "1" Else oNode.Attributes.GetNamedItem("value").Value = "0"
                 End If
-                If oNode.Attributes.GetNamedItem("key").Value = "VentasColor1" Then oNode.Attributes.GetNamedItem("value").Value = Color1
-                If oNode.Attributes.GetNamedItem("key").Value = "VentasColor2" Then oNode.Attributes.GetNamedItem("value").Value = Color2
+                If oNode.Attributes.GetNamedItem("key").Value = "ClientesMostradorColor1" Then oNode.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
+                If oNode.Attributes.GetNamedItem("key").Value = "ClientesMostradorColor2" Then oNode.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
             End If
         Next
         XmlDoc.Save(f.FullName)
