@@ -99,7 +99,7 @@ Partial Public Class ClienteMostradorFE
 
         For Each i In xmlConfigCOl.Item("configuration").Item("Usuario")
             If i.Name = "add" Then
-                If i.Attributes.GetNamedItem("key").Value = "ClienteMostrador" Then
+                If i.Attributes.GetNamedItem("key").Value = "ClientesMostrador" Then
                     'Esto ve si esta maximizado'
                     If Me.WindowState = FormWindowState.Maximized Then
                         ' The window state is saved as "1" when maximized and "0" otherwise.
@@ -110,8 +110,8 @@ Partial Public Class ClienteMostradorFE
                 End If
 
                 '----Ownerdraw
-                If i.Attributes.GetNamedItem("key").Value = "VentasColor1" Then i.Attributes.GetNamedItem("value").Value = Color1
-                If i.Attributes.GetNamedItem("key").Value = "VentasColor2" Then i.Attributes.GetNamedItem("value").Value = Color2
+                If i.Attributes.GetNamedItem("key").Value = "ClienteMostradorColor1" Then i.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
+                If i.Attributes.GetNamedItem("key").Value = "ClienteMostradorColor2" Then i.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
                 '----Ownerdraw
 
             End If
