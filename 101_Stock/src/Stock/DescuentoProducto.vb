@@ -430,6 +430,7 @@ Partial Public Class DescuentoProducto
     End Sub
 
     Sub Cancelar()
+        codigo_existe = True
         TextBox2.ReadOnly = False
         HabilitarBotones()
         cmdNuevo.Focus()
