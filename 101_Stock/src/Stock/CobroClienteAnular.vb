@@ -450,11 +450,11 @@ Partial Public Class CobroClienteAnular
         For Each Elemento_xml In Archivo_xml.Item("configuration").Item("Usuario")
 
             If Elemento_xml.Name = "add" Then
-                If Elemento_xml.Attributes.GetNamedItem("key").Value = "CobroClienteColor1" Then
-                    Elemento_xml.Attributes.GetNamedItem("value").Value = Color1
+                If Elemento_xml.Attributes.GetNamedItem("key").Value = "CobranzasColor1" Then
+                    Elemento_xml.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
                 End If
-                If Elemento_xml.Attributes.GetNamedItem("key").Value = "CobroClienteColor2" Then
-                    Elemento_xml.Attributes.GetNamedItem("value").Value = Color2
+                If Elemento_xml.Attributes.GetNamedItem("key").Value = "CobranzasColor2" Then
+                    Elemento_xml.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
                 End If
             End If
         Next
