@@ -1023,11 +1023,11 @@ Partial Public Class AutorizacionOrden
                         nodoXML.Attributes.GetNamedItem("value").Value = "0"
                     End If
                 End If
-                If nodoXML.Attributes.GetNamedItem("key").Value = "AOrdenColor1" Then
-                    nodoXML.Attributes.GetNamedItem("value").Value = Color1
+                If nodoXML.Attributes.GetNamedItem("key").Value = "AutorizacionOrdenColor1" Then
+                    nodoXML.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
                 End If
-                If nodoXML.Attributes.GetNamedItem("key").Value = "AOrdenColor2" Then
-                    nodoXML.Attributes.GetNamedItem("value").Value = Color2
+                If nodoXML.Attributes.GetNamedItem("key").Value = "AutorizacionOrdenColor2" Then
+                    nodoXML.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
                 End If
             End If
         Next
