@@ -201,7 +201,7 @@ Partial Public Class AutorizaDescuento
         xml.Load(f.FullName)
         For Each n As XmlNode In xml("configuration")("Usuario")
             If n.Name = "add" Then
-                If n.Attributes.GetNamedItem("key").Value = "AutorizaDescuentoEstado" Then
+                If n.Attributes.GetNamedItem("key").Value = "AutorizaDescuento" Then
                     If Me.WindowState = FormWindowState.Maximized Then
                         n.Attributes.GetNamedItem("value").Value = "1"
                     Else
