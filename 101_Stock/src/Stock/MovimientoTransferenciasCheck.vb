@@ -128,18 +128,18 @@ Partial Public Class MovimientoTransferenciasCheck
         'escribo las propiedades de los coytroles en el archivo de configuracion
         For Each mNode As XmlNode In objXml("configuration")("Usuario")
             If mNode.Name = "add" Then
-                If mNode.Attributes.GetNamedItem("key").Value = "MovimientoAjustes" Then
+                If mNode.Attributes.GetNamedItem("key").Value = "ControlCargaTransferencia" Then
                     If Me.WindowState = FormWindowState.Maximized Then
                         mNode.Attributes.GetNamedItem("value").Value = "1"
                     Else
                         mNode.Attributes.GetNamedItem("value").Value = "0"
                     End If
                 End If
-                If mNode.Attributes.GetNamedItem("key").Value = "MovimientoAjustesColor1" Then
-                    mNode.Attributes.GetNamedItem("value").Value = Color1
+                If mNode.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor1" Then
+                    mNode.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
                 End If
-                If mNode.Attributes.GetNamedItem("key").Value = "MovimientoAjustesColor2" Then
-                    mNode.Attributes.GetNamedItem("value").Value = Color2
+                If mNode.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor2" Then
+                    mNode.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
                 End If
             End If
         Next
