@@ -114,7 +114,7 @@ Partial Public Class MovimientoOrdenTransferencias
         ' window state is stored as "1" for maximized and "0" otherwise.
         For Each a In xmldoc("configuration")("Usuario")
             If a.Name = "add" Then
-                If a.Attributes.GetNamedItem("key").Value = "MovimientoAjustes" Then
+                If a.Attributes.GetNamedItem("key").Value = "ControlCargaTransferencia" Then
                     If Me.WindowState = FormWindowState.Maximized Then
                         a.Attributes.GetNamedItem("value").Value = "1"
                     Else
@@ -124,13 +124,13 @@ Partial Public Class MovimientoOrdenTransferencias
                 End If
             End If
             If a.Name = "add" Then
-                If a.Attributes.GetNamedItem("key").Value = "MovimientoAjustesColor1" Then
-                    a.Attributes.GetNamedItem("value").Value = Color1
+                If a.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor1" Then
+                    a.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
                 End If
             End If
             If a.Name = "add" Then
-                If a.Attributes.GetNamedItem("key").Value = "MovimientoAjustesColor2" Then
-                    a.Attributes.GetNamedItem("value").Value = Color2
+                If a.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor2" Then
+                    a.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
                 End If
             End If
         Next
