@@ -132,18 +132,18 @@ Partial Public Class RangoResumenIVA
         While objetos.MoveNext
             objeto = CType(objetos.Current, XmlNode)
             If objeto.Name = "add" Then
-                If objeto.Attributes.GetNamedItem("key").Value = "RangoResumenFacturas" Then
+                If objeto.Attributes.GetNamedItem("key").Value = Me.Name Then
                     If Me.WindowState = FormWindowState.Maximized Then
                         objeto.Attributes.GetNamedItem("value").Value = "1"
                     Else
                         objeto.Attributes.GetNamedItem("value").Value = "0"
                     End If
                 End If
-                If objeto.Attributes.GetNamedItem("key").Value = "RangoResumenFacturasColor1" Then
-                    objeto.Attributes.GetNamedItem("value").Value = Color1
+                If objeto.Attributes.GetNamedItem("key").Value = Me.Name & "Color1" Then
+                    objeto.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
                 End If
-                If objeto.Attributes.GetNamedItem("key").Value = "RangoResumenFacturasColor2" Then
-                    objeto.Attributes.GetNamedItem("value").Value = Color2
+                If objeto.Attributes.GetNamedItem("key").Value = Me.Name & "Color2" Then
+                    objeto.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
                 End If
             End If
         End While
