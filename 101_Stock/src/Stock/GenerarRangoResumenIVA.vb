@@ -120,18 +120,18 @@ Partial Public Class GenerarRangoResumenIVA
         Dim xNode1 As XmlNode
         For Each xNode1 In XmlDoc("configuration")("Usuario")
             If xNode1.Name = "add" Then
-                If xNode1.Attributes.GetNamedItem("key").Value = "RangoResumenFacturas" Then
+                If xNode1.Attributes.GetNamedItem("key").Value = Me.Name Then
                     If Me.WindowState = FormWindowState.Maximized Then
                         xNode1.Attributes.GetNamedItem("value").Value = "1"
                     Else
                         xNode1.Attributes.GetNamedItem("value").Value = "0"
                     End If
                 End If
-                If xNode1.Attributes.GetNamedItem("key").Value = "RangoResumenFacturasColor1" Then
-                    xNode1.Attributes.GetNamedItem("value").Value = Color1
+                If xNode1.Attributes.GetNamedItem("key").Value = Me.Name & "Color1" Then
+                    xNode1.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
                 End If
-                If xNode1.Attributes.GetNamedItem("key").Value = "RangoResumenFacturasColor2" Then
-                    xNode1.Attributes.GetNamedItem("value").Value = Color2
+                If xNode1.Attributes.GetNamedItem("key").Value = Me.Name & "Color2" Then
+                    xNode1.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
                 End If
             End If
         Next
