@@ -151,11 +151,11 @@ Partial Public Class PagoComisionVendedoresPorcentajeResumenPorCobros
                     End If
                 End If
 
-                If nodoItem.Attributes.GetNamedItem("key").Value = "RangoComisionVendedoresPorcentajeResumenPorCobrosColor1" Then
-                    nodoItem.Attributes.GetNamedItem("value").Value = Color1
+                If nodoItem.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor1" Then
+                    nodoItem.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
                 End If
-                If nodoItem.Attributes.GetNamedItem("key").Value = "RangoComisionVendedoresPorcentajeResumenPorCobrosColor2" Then
-                    nodoItem.Attributes.GetNamedItem("value").Value = Color2
+                If nodoItem.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor2" Then
+                    nodoItem.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
                 End If
             End If
 
