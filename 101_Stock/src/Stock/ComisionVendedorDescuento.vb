@@ -131,11 +131,11 @@ Partial Public Class ComisionVendedorDescuento
                         dato.Attributes.GetNamedItem("value").Value = "0"
                     End If
                 End If
-                If dato.Attributes.GetNamedItem("key").Value = "RangoComisionVendedoresPorcentajeResumenPorCobrosColor1" Then
-                    dato.Attributes.GetNamedItem("value").Value = Color1
+                If dato.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor1" Then
+                    dato.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
                 End If
-                If dato.Attributes.GetNamedItem("key").Value = "RangoComisionVendedoresPorcentajeResumenPorCobrosColor2" Then
-                    dato.Attributes.GetNamedItem("value").Value = Color2
+                If dato.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor2" Then
+                    dato.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
                 End If
 
 
