@@ -139,13 +139,13 @@ Partial Public Class GenerarPagoComision
                     End If
                 End If
 
-                If xmlItem.Attributes.GetNamedItem("key").Value = "RangoCobranzasVendedorVentaColor1" Then
-                    ' Color1 and Color2 are filled only by ColorChanged.
-                    xmlItem.Attributes.GetNamedItem("value").Value = Color1
+                If xmlItem.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor1" Then
+                    ' The pickers' current colours are written, whether or not ColorChanged has run.
+                    xmlItem.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
                 End If
 
-                If xmlItem.Attributes.GetNamedItem("key").Value = "RangoCobranzasVendedorVentaColor2" Then
-                    xmlItem.Attributes.GetNamedItem("value").Value = Color2
+                If xmlItem.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor2" Then
+                    xmlItem.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
                 End If
             End If
         Next
