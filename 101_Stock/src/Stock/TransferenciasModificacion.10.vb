@@ -104,9 +104,8 @@ Partial Public Class TransferenciasModificacion
         ' Only existing "add" nodes are updated, so a key missing from the file is never created.
         For Each nodoXml In configXml("configuration")("Usuario")
             If nodoXml.Name = "add" Then
-                ' The window state is saved under "Transferencias" but read under Me.Name, so the
-                ' two agree only while the form's Name is Transferencias.
-                If nodoXml.Attributes.GetNamedItem("key").Value = "Transferencias" Then
+                ' The window state is saved under Me.Name, the key the load reads.
+                If nodoXml.Attributes.GetNamedItem("key").Value = Me.Name.ToString Then
                     If Me.WindowState = FormWindowState.Maximized Then
                         nodoXml.Attributes.GetNamedItem("value").Value = 1
                     Else
