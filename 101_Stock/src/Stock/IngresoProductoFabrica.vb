@@ -86,15 +86,14 @@ Partial Public Class IngresoProductoFabrica
         For Each node As XmlNode In doc("configuration")("Usuario")
             If node.Name = "add" Then
 
-                ' Keys written here are the form's Name plus Color1 or Color2, while
-                ' Configuraciones reads fixed IngresoProduccionFabrica keys. The two meet only
-                ' while Name is IngresoProduccionFabrica. Only existing add nodes are updated and
-                ' none is created, so a missing key means that colour is not saved.
-                If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    node.Attributes.GetNamedItem("value").Value = Color1
+                ' Keys written here are the IngresoProduccionFabrica keys that Configuraciones
+                ' reads. Only existing add nodes are updated and none is created, so a missing key
+                ' means that colour is not saved.
+                If node.Attributes.GetNamedItem("key").Value = "IngresoProduccionFabricaColor1" Then
+                    node.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
                 End If
-                If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    node.Attributes.GetNamedItem("value").Value = Color2
+                If node.Attributes.GetNamedItem("key").Value = "IngresoProduccionFabricaColor2" Then
+                    node.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
                 End If
 
             End If
