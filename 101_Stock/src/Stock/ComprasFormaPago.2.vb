@@ -109,14 +109,14 @@ Partial Public Class ComprasFormaPago
 
                 ' Only keys already in the file are updated. No node is created, so a colour
                 ' without its key is never stored.
-                If miNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
+                If miNode.Attributes.GetNamedItem("key").Value = "CompraColor1" Then
 
-                    miNode.Attributes.GetNamedItem("value").Value = Color1
+                    miNode.Attributes.GetNamedItem("value").Value = TopLeftColor.Color.Name.ToString
 
                 End If
-                If miNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
+                If miNode.Attributes.GetNamedItem("key").Value = "CompraColor2" Then
 
-                    miNode.Attributes.GetNamedItem("value").Value = Color2
+                    miNode.Attributes.GetNamedItem("value").Value = BottomRightColor.Color.Name.ToString
                 End If
             End If
 
