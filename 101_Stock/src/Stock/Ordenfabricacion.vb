@@ -438,7 +438,6 @@ Partial Public Class Ordenfabricacion
                 dtCodigo = sentOrdenFabricacion.DsRecorrerCodigoSucursalPertenece(EmpCodigo, SucCodigoPertenece)
             End If
 
-            dtCodigo = sentOrdenFabricacion.DsRecorrerCodigo(EmpCodigo)
             AsignarDataBinds()
 
             CargarDatos = False
@@ -457,7 +456,7 @@ Partial Public Class Ordenfabricacion
 
         dtDescripcion.Rows.Clear()
 
-        dtDescripcion = sentOrdenFabricacion.DsRecorrerDescripcion(Val(TextBox1.Tag))
+        dtDescripcion = sentOrdenFabricacion.DsRecorrerDescripcion(Val(TextBox1.Text))
         Fecha1.DataBindings.Add(New Binding("Text", dtDescripcion, "FECHA"))
 
         TextBox7.DataBindings.Add(New Binding("Tag", dtDescripcion, "CODRUBRO"))
