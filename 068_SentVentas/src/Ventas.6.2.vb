@@ -254,7 +254,7 @@ Partial Public Class Ventas
                     cmd.CommandText = sql
                     cmd.Parameters.Clear()
                     cmd.Parameters.AddWithValue("@codproducto", detalles.Rows(i).Item("Codproducto"))
-                    cmd.Parameters.AddWithValue("@cantidad", Reemplazar(detalles.Rows(i).Item("Cantidad"), ",", "."))
+                    cmd.Parameters.AddWithValue("@cantidad", Reemplazar(Reemplazar(detalles.Rows(i).Item("Cantidad"), ".", ""), ",", "."))
                     cmd.ExecuteNonQuery()
                     cmd.Parameters.Clear()
 
