@@ -259,7 +259,7 @@ Partial Public Class Ventas
                     cmd.CommandText = sql
                     cmd.Parameters.Clear()
                     cmd.Parameters.AddWithValue("@CODPRODUCTO", detalles.Rows(indice)("Codproducto"))
-                    cmd.Parameters.AddWithValue("@CANTIDAD", "" & reemplazar(detalles.Rows(indice)("Cantidad"), ",", "."))
+                    cmd.Parameters.AddWithValue("@CANTIDAD", "" & reemplazar(reemplazar(detalles.Rows(indice)("Cantidad"), ".", ""), ",", "."))
                     cmd.Parameters.AddWithValue("@FECHAVENTA", CStr(fechaVenta))
                     cmd.Parameters.AddWithValue("@FECGRA", strFecha)
                     cmd.ExecuteNonQuery()
