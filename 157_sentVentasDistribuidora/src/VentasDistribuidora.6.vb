@@ -225,7 +225,7 @@ Partial Public Class VentasDistribuidora
                     ' Parameters are not cleared after the existence query, so @CODPRODUCTO
                     ' carries over and only @CANTIDAD is added here. Both statements above need
                     ' the two parameters.
-                    cmd.Parameters.AddWithValue("@CANTIDAD", Reemplazar(detalles.Rows(i).Item("Cantidad"), ",", "."))
+                    cmd.Parameters.AddWithValue("@CANTIDAD", Reemplazar(Reemplazar(detalles.Rows(i).Item("Cantidad"), ".", ""), ",", "."))
                     cmd.ExecuteNonQuery()
                 Next
             End If
