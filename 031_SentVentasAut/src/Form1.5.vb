@@ -232,7 +232,7 @@ Partial Public Class Form1
                     ' @CODPRODUCTO is still bound from the existence check above, because
                     ' Parameters.Clear is not called in between. Only @CANTIDAD is added here, so
                     ' clearing earlier would leave the product code unbound.
-                    com.Parameters.AddWithValue("@CANTIDAD", "" & Funcion.Cadenas.Reemplazar(detalles.Rows(i).Item("Cantidad"), ",", "."))
+                    com.Parameters.AddWithValue("@CANTIDAD", "" & Funcion.Cadenas.Reemplazar(Funcion.Cadenas.Reemplazar(detalles.Rows(i).Item("Cantidad"), ".", ""), ",", "."))
                     com.ExecuteNonQuery()
                     com.Parameters.Clear()
 
