@@ -258,7 +258,7 @@ Public Class NotaCredito
                     sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + @CANTIDAD WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = @CODPRODUCTO"
                 End If
                 cmd2.CommandText = sql
-                cmd2.Parameters.AddWithValue("@CANTIDAD", Funcion.Cadenas.Reemplazar(detalles.Rows(i).Item("Cantidad"), ",", "."))
+                cmd2.Parameters.AddWithValue("@CANTIDAD", Funcion.Cadenas.Reemplazar(Funcion.Cadenas.Reemplazar(detalles.Rows(i).Item("Cantidad"), ".", ""), ",", "."))
                 cmd2.ExecuteNonQuery()
                 cmd2.Parameters.Clear()
             Next
@@ -579,7 +579,7 @@ Public Class NotaCredito
                     sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + @CANTIDAD WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = @CODPRODUCTO"
                 End If
                 cmd3.CommandText = sql
-                cmd3.Parameters.AddWithValue("@CANTIDAD", Funcion.Cadenas.Reemplazar(detalles.Rows(i).Item("Cantidad"), ",", "."))
+                cmd3.Parameters.AddWithValue("@CANTIDAD", Funcion.Cadenas.Reemplazar(Funcion.Cadenas.Reemplazar(detalles.Rows(i).Item("Cantidad"), ".", ""), ",", "."))
                 cmd3.ExecuteNonQuery()
                 cmd3.Parameters.Clear()
             Next
