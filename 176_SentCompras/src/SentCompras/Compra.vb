@@ -381,13 +381,13 @@ Public Class Compra
         Try
             Dim i As Integer
             ' Stock is reduced by the quantities in the caller's detalles, not by the saved lines.
-            ' Cantidad goes through Funcion.Cadenas.Reemplazar rather than the dot-stripping used
-            ' on insert.
+            ' Cantidad has its thousands dots stripped before the comma becomes a point, as on
+            ' insert.
             For i = 0 To detalles.Rows.Count - 1
                 sql = ""
                 sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - @pCantidad WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = @pCodProducto"
                 cmd.Parameters.Clear()
-                cmd.Parameters.AddWithValue("@pCantidad", Funcion.Cadenas.Reemplazar(detalles.Rows(i).Item("Cantidad"), ",", "."))
+                cmd.Parameters.AddWithValue("@pCantidad", Funcion.Cadenas.Reemplazar(Funcion.Cadenas.Reemplazar(detalles.Rows(i).Item("Cantidad"), ".", ""), ",", "."))
                 cmd.Parameters.AddWithValue("@pCodProducto", detalles.Rows(i).Item("Codproducto"))
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
