@@ -777,7 +777,7 @@ Partial Public Class TransferenciasBalanceado
                     Dim campoVal As String = If(IsDBNull(detalles.Rows(0)("codigo")), "", detalles.Rows(0)("codigo"))
                     Dim campoCant As Object = If(detalles.Rows(0)("cantidad") Is Nothing, "", detalles.Rows(0)("cantidad"))
 
-                    Dim cantidadB As String = Replace(CStr(campoCant), ",", ".")
+                    Dim cantidadB As String = Replace(Replace(CStr(campoCant), ".", ""), ",", ".")
                     sql = ""
                     sql = " DECLARE @CODTICKETBAL AS NUMERIC(9)   SET @CODTICKETBAL = (SELECT ISNULL(MAX(CODTICKETBAL), 0) + 1 FROM TRANSFERENCIABALANCEADO)  INSERT INTO TRANSFERENCIABALANCEADO (CODTICKETBAL, NUMBASCULA, NUMTICKETBAL, EMPRESAORIGEN, EMPRESADESTINO, " & _
                             "  NUMREMISION, CHOFER, CICHOFER, CHAPA, NUMPRODUCTO, PESONETO, PRECINTAN1, PRECINTAN2, PRECINTAN3, PRECINTAN4, " & _
