@@ -558,9 +558,9 @@ Partial Public Class TransferenciasBalanceado
                         count = count + 1
                         cantTotalCompra = cantTotalCompra + CDec(detalles.Rows(i)("Cantidad"))
                         costoPromedioTotal = costoPromedioTotal + CDec(detalles.Rows(i)("CostoPromedio"))
+                        total = total + CDec(detalles.Rows(i)("Cantidad")) * CDec(detalles.Rows(i)("CostoPromedio"))
                     End If
                 Next
-                total = costoPromedioTotal * cantTotalCompra
                 tot = Math.Round(total, 5).ToString
                 tot = tot.Replace(".", "")
                 tot = tot.Replace(",", ".")
