@@ -314,11 +314,10 @@ Partial Public Class TransferenciasProduccion
                         Ii = Ii + 1
                         Cantidad = Cantidad + CDec(detalles.Rows(i).Item("Cantidad"))
                         Costom = Costom + CDec(detalles.Rows(i).Item("CostoPromedio"))
+                        CostoT = CostoT + CDec(detalles.Rows(i).Item("Cantidad")) * CDec(detalles.Rows(i).Item("CostoPromedio"))
                     End If
                 Next
-                ' As in the chick version, CostoT is the summed row cost times the summed
-                ' quantity.
-                CostoT = Costom * Cantidad
+                ' As in the chick version, CostoT is the sum of quantity times cost per row.
                 sCostoT = Math.Round(CostoT, 5).ToString
                 sCostoT = sCostoT.Replace(".", "")
                 sCostoT = sCostoT.Replace(",", ".")
