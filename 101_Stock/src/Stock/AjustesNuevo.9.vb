@@ -350,7 +350,9 @@ Partial Public Class AjustesNuevo
             EstadoDetalle6 = 0
             Linea_6 = 0
             For x = 0 To detDsn.Rows.Count - 1
-                detDsn.Rows(x).Item("Lin") = x + 1
+                If detDsn.Rows(x).RowState <> DataRowState.Deleted Then
+                    detDsn.Rows(x).Item("Lin") = x + 1
+                End If
             Next
             If detDsn.Rows.Count = 0 Then
                 dgDsn.TableStyles.Clear()
@@ -479,7 +481,9 @@ Partial Public Class AjustesNuevo
             EstadoDetalle7 = 1
             Linea_7 = 0
             For x = 0 To detSimcard.Rows.Count - 1
-                detSimcard.Rows(x).Item("Lin") = x + 1
+                If detSimcard.Rows(x).RowState <> DataRowState.Deleted Then
+                    detSimcard.Rows(x).Item("Lin") = x + 1
+                End If
             Next
             If detSimcard.Rows.Count = 0 Then
                 dgSimcard.TableStyles.Clear()
