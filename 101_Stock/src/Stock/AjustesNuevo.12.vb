@@ -336,7 +336,9 @@ Namespace Stock
 
                     ' Renumbering keeps Lin equal to index + 1, which the append paths rely on.
                     For i = 0 To detTarjetas.Rows.Count() - 1
-                        detTarjetas.Rows(i)("Lin") = i + 1
+                        If detTarjetas.Rows(i).RowState <> DataRowState.Deleted Then
+                            detTarjetas.Rows(i)("Lin") = i + 1
+                        End If
                     Next
 
                     ' When the last row is gone, the grid is unbound and its styles cleared.
