@@ -565,7 +565,9 @@ Partial Public Class CompraCOPIA
             EstadoDetalle6 = 1
             Linea_6 = 0
             For FilaImplicita = 0 To detDsn.Rows.Count - 1
-                detDsn.Rows(FilaImplicita).Item("Lin") = FilaImplicita + 1
+                If detDsn.Rows(FilaImplicita).RowState <> DataRowState.Deleted Then
+                    detDsn.Rows(FilaImplicita).Item("Lin") = FilaImplicita + 1
+                End If
             Next
             If detDsn.Rows.Count = 0 Then
                 dgDsn.TableStyles.Clear()
@@ -633,7 +635,9 @@ Partial Public Class CompraCOPIA
             EstadoDetalle8 = 1
             Linea_8 = 0
             For FilaImplicita = 0 To detTarjeta.Rows.Count - 1
-                detTarjeta.Rows(FilaImplicita).Item("Lin") = FilaImplicita + 1
+                If detTarjeta.Rows(FilaImplicita).RowState <> DataRowState.Deleted Then
+                    detTarjeta.Rows(FilaImplicita).Item("Lin") = FilaImplicita + 1
+                End If
             Next
             If detTarjeta.Rows.Count = 0 Then
                 dgTarjeta.TableStyles.Clear()
