@@ -571,7 +571,9 @@ Partial Public Class CompraCOPIAFennobex
                 Linea_6 = 0
 
                 For j = 0 To detDsn.Rows.Count - 1
-                    detDsn.Rows(j).Item("Lin") = j + 1
+                    If detDsn.Rows(j).RowState <> DataRowState.Deleted Then
+                        detDsn.Rows(j).Item("Lin") = j + 1
+                    End If
                 Next
 
                 If detDsn.Rows.Count = 0 Then
@@ -618,7 +620,9 @@ Partial Public Class CompraCOPIAFennobex
                 Linea_7 = 0
 
                 For j = 0 To detSimcard.Rows.Count - 1
-                    detSimcard.Rows(j).Item("Lin") = j + 1
+                    If detSimcard.Rows(j).RowState <> DataRowState.Deleted Then
+                        detSimcard.Rows(j).Item("Lin") = j + 1
+                    End If
                 Next
 
                 If detSimcard.Rows.Count = 0 Then
@@ -665,7 +669,9 @@ Partial Public Class CompraCOPIAFennobex
                 Linea_8 = 0
 
                 For j = 0 To detTarjeta.Rows.Count - 1
-                    detTarjeta.Rows(j).Item("Lin") = j + 1
+                    If detTarjeta.Rows(j).RowState <> DataRowState.Deleted Then
+                        detTarjeta.Rows(j).Item("Lin") = j + 1
+                    End If
                 Next
 
                 If detTarjeta.Rows.Count = 0 Then
