@@ -377,7 +377,9 @@ Partial Public Class CompraCOPIAVerificacion
             EstadoDetalle6 = 1
             Linea_6 = 0
             For i = 0 To detDsn.Rows.Count - 1
-                detDsn.Rows(i).Item("Lin") = i + 1
+                If detDsn.Rows(i).RowState <> DataRowState.Deleted Then
+                    detDsn.Rows(i).Item("Lin") = i + 1
+                End If
             Next
             If detDsn.Rows.Count = 0 Then
                 dgDsn.TableStyles.Clear()
@@ -436,7 +438,9 @@ Partial Public Class CompraCOPIAVerificacion
             EstadoDetalle8 = 1
             Linea_8 = 0
             For i = 0 To detTarjeta.Rows.Count - 1
-                detTarjeta.Rows(i).Item("Lin") = i + 1
+                If detTarjeta.Rows(i).RowState <> DataRowState.Deleted Then
+                    detTarjeta.Rows(i).Item("Lin") = i + 1
+                End If
             Next
             If detTarjeta.Rows.Count = 0 Then
                 dgTarjeta.TableStyles.Clear()
