@@ -432,7 +432,9 @@ Partial Public Class DevolucionTORVELIX
                 EstadoDetalle6 = 0
                 Linea_6 = 0
                 For i = 0 To detDsn.Rows.Count - 1
-                    detDsn.Rows(i)("Lin") = i + 1
+                    If detDsn.Rows(i).RowState <> DataRowState.Deleted Then
+                        detDsn.Rows(i)("Lin") = i + 1
+                    End If
                 Next
                 If detDsn.Rows.Count = 0 Then
                     dgDsn.TableStyles.Clear()
