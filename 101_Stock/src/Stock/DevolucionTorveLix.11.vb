@@ -21,7 +21,9 @@ Partial Public Class DevolucionTORVELIX
                 EstadoDetalle8 = 0
                 Linea_8 = 0
                 For i = 0 To detTarjetas.Rows.Count - 1
-                    detTarjetas.Rows(i).Item("Lin") = i + 1
+                    If detTarjetas.Rows(i).RowState <> DataRowState.Deleted Then
+                        detTarjetas.Rows(i).Item("Lin") = i + 1
+                    End If
                 Next
                 If detTarjetas.Rows.Count = 0 Then
                     dgTarjeta.TableStyles.Clear()
