@@ -386,7 +386,9 @@ Partial Public Class TransferenciasModificacion
                 Linea_6 = 0
 
                 For i = 0 To detDsn.Rows.Count - 1
-                    detDsn.Rows(i).Item("Lin") = i + 1
+                    If detDsn.Rows(i).RowState <> DataRowState.Deleted Then
+                        detDsn.Rows(i).Item("Lin") = i + 1
+                    End If
                 Next
 
                 ' When the last handset goes, the grid is unbound. MakeStyleDSN then installs the
