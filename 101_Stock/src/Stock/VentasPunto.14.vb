@@ -539,6 +539,8 @@ Partial Public Class VentasPunto
             TxtMoneda29.TextoSQL(TxtMoneda29.Text)
 
         Catch ex As Exception
+            TxtMoneda30.Text = ""
+            TxtMoneda29.Text = ""
         Finally
             'mensaje si no hay cotizacion
             If TxtMoneda30.Text.Length = 0 Then
