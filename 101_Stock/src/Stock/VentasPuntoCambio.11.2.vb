@@ -86,6 +86,8 @@ Partial Public Class VentasPuntoCambio
             TxtMoneda30.TextoSQL(TxtMoneda30.Text)
             TxtMoneda29.TextoSQL(TxtMoneda29.Text)
         Catch
+            TxtMoneda30.Text = ""
+            TxtMoneda29.Text = ""
         Finally
             ' As above, an empty first rate is the only sign that the rate lookup for the date in
             ' TextBox5 found nothing or failed.
