@@ -518,6 +518,8 @@ Partial Public Class VentasPuntoCambio
             TxtMoneda30.TextoSQL(TxtMoneda30.Text)
             TxtMoneda29.TextoSQL(TxtMoneda29.Text)
         Catch
+            TxtMoneda30.Text = ""
+            TxtMoneda29.Text = ""
 
         Finally
             If TxtMoneda30.Text.Length = 0 Then
