@@ -300,6 +300,8 @@ Partial Public Class VentasPuntoCopia
             TxtMoneda29.TextoSQL(TxtMoneda29.Text)
 
         Catch
+            TxtMoneda30.Text = ""
+            TxtMoneda29.Text = ""
         Finally
             If TxtMoneda30.Text.Length = 0 Then
                 Mensaje(("No existe una cotización cargada para la fecha " & TextBox5.Text) & " , por favor ingrese una")
