@@ -250,6 +250,8 @@ Partial Public Class VentasPresupuesto
             Call TxtMoneda29.TextoSQL(TxtMoneda29.Text)
 
         Catch
+            TxtMoneda30.Text = ""
+            TxtMoneda29.Text = ""
         Finally
             ' Only the first payment rate is checked here; an empty second rate raises no warning.
             If TxtMoneda30.Text.Length = 0 Then
