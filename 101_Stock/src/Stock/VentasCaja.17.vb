@@ -513,6 +513,8 @@ Partial Public Class VentasCaja
             TxtMoneda34.TextoSQL(TxtMoneda34.Text)
 
         Catch
+            TxtMoneda35.Text = ""
+            TxtMoneda34.Text = ""
 
         Finally
             If TxtMoneda35.Text.Length = 0 Then
