@@ -112,6 +112,8 @@ Partial Public Class Cobro
             TxtMoneda36.TextoSQL(TxtMoneda36.Text)
             TxtMoneda34.TextoSQL(TxtMoneda34.Text)
         Catch
+            TxtMoneda36.Text = ""
+            TxtMoneda34.Text = ""
         Finally
             If TxtMoneda36.Text.Length = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & Fecha1 & " , por favor ingrese una", WinPopup1)
