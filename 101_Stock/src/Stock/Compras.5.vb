@@ -549,6 +549,8 @@ Partial Public Class Compras
             TxtMoneda36.TextoSQL(TxtMoneda36.Text)
             TxtMoneda34.TextoSQL(TxtMoneda34.Text)
         Catch
+            TxtMoneda36.Text = ""
+            TxtMoneda34.Text = ""
         Finally
             If TxtMoneda36.Text.Length = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & TextBox5.Text & " , por favor ingrese una")
