@@ -37,6 +37,8 @@ Partial Public Class CompraImportacion
             TxtMoneda34.TextoSQL(TxtMoneda34.Text)
 
         Catch ex As Exception
+            TxtMoneda36.Text = ""
+            TxtMoneda34.Text = ""
 
         Finally
 
