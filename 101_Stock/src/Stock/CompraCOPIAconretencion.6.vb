@@ -80,6 +80,8 @@ Partial Public Class CompraCOPIAconretencion
             TxtMoneda34.TextoSQL(TxtMoneda34.Text)
 
         Catch
+            TxtMoneda36.Text = ""
+            TxtMoneda34.Text = ""
         Finally
             ' An empty purchase rate is taken to mean that no rate exists for that date, whatever
             ' exception was swallowed above.
