@@ -170,6 +170,8 @@ Partial Public Class CompraCOPIA
             TxtMoneda18.TextoSQL(TxtMoneda18.Text)
             TxtMoneda19.TextoSQL(TxtMoneda19.Text)
         Catch
+            TxtMoneda18.Text = ""
+            TxtMoneda19.Text = ""
         Finally
             ' This runs even when the lookup throws, so the user is warned whenever either rate
             ' box is left empty, not only when the query returns no row.
