@@ -83,6 +83,8 @@ Partial Public Class CompraCOPIAVerificacion
 
 
         Catch
+            TxtMoneda18.Text = ""
+            TxtMoneda19.Text = ""
         Finally
             ' This runs on success and on failure alike. An empty box means either no rate row for
             ' the date or a failed lookup, and both get the same message.
