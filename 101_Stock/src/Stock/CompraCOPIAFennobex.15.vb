@@ -223,6 +223,8 @@ Partial Public Class CompraCOPIAFennobex
             TxtMoneda18.TextoSQL(Me.TxtMoneda18.Text)
             TxtMoneda19.TextoSQL(Me.TxtMoneda19.Text)
         Catch
+            TxtMoneda18.Text = ""
+            TxtMoneda19.Text = ""
         Finally
             ' This runs in Finally, so the warning also shows when the rate lookup throws; an
             ' empty field here means no rate row was found for the date in Fecha1.
