@@ -264,6 +264,8 @@ Partial Public Class ComprasImportacion
                 caja.TextoSQL(caja.Text)
             Next
         Catch
+            TxtMoneda18.Text = ""
+            TxtMoneda19.Text = ""
         Finally
             If TxtMoneda18.Text.Length = 0 Or TxtMoneda19.Text.Length = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & TextBox5.Text & " , por favor ingrese una")
