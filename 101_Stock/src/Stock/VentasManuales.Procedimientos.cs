@@ -496,7 +496,7 @@ public partial class VentasManuales
     /// </summary>
     private void EliminarFormaCobroParaModificar()
     {
-        for (int i = 0; i < dtFormaCobro.Rows.Count; i++)
+        for (int i = dtFormaCobro.Rows.Count - 1; i >= 0; i--)
         {
             switch (Conversions.ToString(dtFormaCobro.Rows[i]["FormaCobro"]))
             {
