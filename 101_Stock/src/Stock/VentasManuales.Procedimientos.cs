@@ -1631,7 +1631,7 @@ public partial class VentasManuales
             if (!Operators.ConditionalCompareObjectEqual(r["CodProducto"], TextBox9.Tag, false))
                 continue;
             string rangoDesde = Conversions.ToString(r["DesdeCodigo"]), rangoHasta = Conversions.ToString(r["HastaCodigo"]);
-            if (EstadoDetalle3 == 0 && (string.CompareOrdinal(desde, rangoDesde) >= 0 && string.CompareOrdinal(desde, rangoHasta) <= 0 || string.CompareOrdinal(hasta, rangoDesde) >= 0 && string.CompareOrdinal(hasta, rangoHasta) <= 0))
+            if (EstadoDetalle3 == 0 && (string.CompareOrdinal(desde, rangoDesde) >= 0 && string.CompareOrdinal(desde, rangoHasta) <= 0 || string.CompareOrdinal(hasta, rangoDesde) >= 0 && string.CompareOrdinal(hasta, rangoHasta) <= 0 || string.CompareOrdinal(desde, rangoDesde) <= 0 && string.CompareOrdinal(hasta, rangoHasta) >= 0))
             {
                 Mensajes("El Rango ingresado no es válido...");
                 TextBox5.Focus();
