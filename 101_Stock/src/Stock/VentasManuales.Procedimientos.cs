@@ -1263,6 +1263,7 @@ public partial class VentasManuales
             MostrarPanel = false;
             HabilitarPaneles();
             TextBox9.Focus();
+            return;
         }
         detDsn.DefaultView.RowFilter = " CodProducto = " + Conversions.ToString(TextBox9.Tag);
         bool lleno = detDsn.DefaultView.Count == CantidadAux && EstadoDetalle6 == 0;
