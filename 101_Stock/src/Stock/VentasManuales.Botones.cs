@@ -176,6 +176,7 @@ namespace Stock {
 										this.dgDetalle.Select((int)i);
 										return;
 									}
+									this.detDsn.DefaultView.RowFilter = "";
 								}
 							}
 							long ultimaCantidadSimcard = this.detVentas.Rows.Count - 1;
@@ -188,6 +189,7 @@ namespace Stock {
 										this.dgDetalle.Select((int)i);
 										return;
 									}
+									this.detSimcard.DefaultView.RowFilter = "";
 								}
 							}
 							// The date window applies unless CondicionGrabar is set or the user
