@@ -363,7 +363,8 @@ namespace Stock {
 						{
 							int ultimaSimcard = detSimcard.Rows.Count - 1;
 							for (int k = 0; k <= ultimaSimcard; k++)
-								detSimcard.Rows[k]["Lin"] = k + 1;
+								if (detSimcard.Rows[k].RowState != System.Data.DataRowState.Deleted)
+									detSimcard.Rows[k]["Lin"] = k + 1;
 						}
 
 						detDsn.DefaultView.RowFilter = Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject("CodProducto = ", TextBox9.Tag), " "));
