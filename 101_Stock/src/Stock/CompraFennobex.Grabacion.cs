@@ -319,6 +319,7 @@ namespace Stock
                                                         detDsn.DefaultView.RowFilter = "";
                                                         return;
                                                     }
+                                                    detDsn.DefaultView.RowFilter = "";
                                                 }
 
                                                 fila = checked(fila + 1L);
@@ -343,6 +344,7 @@ namespace Stock
                                                         detSimcard.DefaultView.RowFilter = "";
                                                         return;
                                                     }
+                                                    detSimcard.DefaultView.RowFilter = "";
                                                 }
 
                                                 fila = checked(fila + 1L);
