@@ -289,6 +289,8 @@ Partial Public Class Productos_SugeridoCompras
     Private Sub cmdAceptar_Click(sender As Object, e As EventArgs) Handles cmdAceptar.Click
         ' The filter goes on DefaultView, which the grid does not use, so the grid keeps showing
         ' every row.
+        Me.dgProdSugeridoCompras.EndEdit()
+        If Me.dgProdSugeridoCompras.DataSource IsNot Nothing Then Me.BindingContext(Me.dgProdSugeridoCompras.DataSource).EndCurrentEdit()
         dtProducto.DefaultView.RowFilter = "MarcarProducto = 1"
         If dtProducto.DefaultView.Count > 0 Then
             ' The caller reads this copy of the marked rows after the form closes.
