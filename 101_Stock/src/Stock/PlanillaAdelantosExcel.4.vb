@@ -684,7 +684,7 @@ Partial Public Class PlanillaAdelantosExcel
         If TextBox3.Text.Length > 0 Then
             ' Deactivation needs an operation code. Success or failure comes back as a Boolean and
             ' is only reported in a popup.
-            If ImportarExtractoCuenta.Desactivar(TextBox3.Text, TextBox2.Text, TextBox2.Text, UsuCodigo, EmpCodigo, dtDetalle) = True Then
+            If ImportarExtractoCuenta.Desactivar(TextBox3.Text, EmpCodigo, UsuCodigo, TextBox1.Text, TextBox2.Text, dtDetalle) = True Then
                 Mensajes("Registro Desactivado")
             Else
                 Mensajes("Registro No se Desactivó")
