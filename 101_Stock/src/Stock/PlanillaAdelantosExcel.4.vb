@@ -537,6 +537,10 @@ Partial Public Class PlanillaAdelantosExcel
 
         ' Editing writes straight into the row picked by the last PDA search. It marks the row
         ' "SI" so it can be told apart from rows left as loaded ("NO").
+        If linea < 1 Then
+            Mensajes("Seleccione una Linea!")
+            Exit Sub
+        End If
         dtDetalle.Rows(linea - 1)("Adelanto") = TxtMoneda1.Text
         dtDetalle.Rows(linea - 1)("cedula") = TextBox4.Text
         dtDetalle.Rows(linea - 1)("interb") = TextBox5.Text
