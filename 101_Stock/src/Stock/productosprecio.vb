@@ -242,7 +242,8 @@ Partial Public Class productosprecio
 
     End Sub
     Private Sub cmdCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancelar.Click
-        LeerArchivo(TextBox1.Text, FlatComboBox1.Text, "")
+        Me.DialogResult = DialogResult.Cancel
+        Me.Close()
     End Sub
     Private Sub LeerArchivoT()
         LeerArchivo(TextBox1.Text, FlatComboBox1.Text, "")
