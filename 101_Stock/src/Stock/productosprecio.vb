@@ -134,6 +134,7 @@ Partial Public Class productosprecio
         End If
     End Function
     Private Sub Leerotro(ByVal PathLibro As String)
+        On Error GoTo ErrLeer
         Dim xlApp, xlWorkBook, xlWLibro As Object
 
         Dim wks As Integer
@@ -162,6 +163,7 @@ Partial Public Class productosprecio
 
         Exit Sub
 
+ErrLeer:
         MsgBox(Err.Description)
         On Error Resume Next
         xlApp.Quit()
