@@ -507,9 +507,8 @@ ErrLeer:
     Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
         directorio = TextBox1.Text
         If directorio <> "" Then
-            Dim t As New System.Threading.Thread(AddressOf LeerOtroT)
-            t.Start()
-            t.Join()
+            FlatComboBox1.Items.Clear()
+            Leerotro(directorio)
             Me.Refresh()
         End If
         FlatComboBox1.Focus()
