@@ -230,6 +230,7 @@ Partial Public Class ControlHechauka
     ''' combo.
     ''' </summary>
     Private Sub Leerotro(ByVal PathLibro As String)
+        On Error GoTo ErrLeer
         Me.Refresh()
 
         Dim x1 As Object
@@ -254,6 +255,7 @@ Partial Public Class ControlHechauka
         ' of the workbook.
         Me.FlatComboBox1.SelectedIndex = 0
         Exit Sub
+ErrLeer:
         MsgBox(Err.Description)  'Me avisa de la descripción de los errores.
         On Error Resume Next
         x1.Quit()
