@@ -197,11 +197,9 @@ Partial Public Class ControlHechauka
             Fecha1.Enabled = True
             Fecha2.Enabled = True
 
-            ' Join blocks until the sheet names are loaded, so the combo is filled before focus
-            ' moves to it.
-            Dim thread As New System.Threading.Thread(AddressOf LeerOtroT)
-            thread.Start()
-            thread.Join()
+            ' The sheet names are read on the UI thread, so the combo is filled before focus moves
+            ' to it.
+            Leerotro(directorio)
             Me.Refresh()
         End If
         Me.FlatComboBox1.Focus()
@@ -790,9 +788,8 @@ ErrLeer:
         Me.directorio = Me.TextBox1.Text
         If directorio <> "" Then
 
-            Dim thread As New System.Threading.Thread(AddressOf LeerOtroT)
-            thread.Start()
-            thread.Join()
+            Me.FlatComboBox1.Items.Clear()
+            Leerotro(directorio)
             Me.Refresh()
         End If
         Me.FlatComboBox1.Focus()
