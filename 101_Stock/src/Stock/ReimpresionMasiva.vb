@@ -467,6 +467,7 @@ Partial Public Class ReimpresionMasiva
 
 
             End If
+            frmMensaje.Dispose()
 
 
         End If
