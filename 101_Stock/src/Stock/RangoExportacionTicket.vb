@@ -823,6 +823,7 @@ Partial Public Class RangoExportacionTicket
 
             End If
         End If
+        objfrmMensaje.Dispose()
 
     End Sub
 
