@@ -797,7 +797,7 @@ Partial Public Class RangoImpresionTicket
             '--------------------------
             Dim pdDialog As New System.Drawing.Printing.PrintDocument
 
-            If PrintDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+            If PrintDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then frmMen.Dispose() : Exit Sub
             nomImpresora = PrintDialog1.PrinterSettings.PrinterName
             PrintDialog1.Dispose()
 
@@ -840,6 +840,7 @@ Partial Public Class RangoImpresionTicket
 
             End If
         End If
+        frmMen.Dispose()
 
     End Sub
 
