@@ -183,6 +183,7 @@ Partial Public Class CierreTicket
             Label7.Text = "Ticket no Impreso"
             Call Limpiar()
         End If
+        msg.Dispose()
     End Sub
 
     Private Sub ImprimirTicket()
