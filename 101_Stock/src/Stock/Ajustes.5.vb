@@ -447,6 +447,7 @@ Partial Public Class Ajustes
 
             If nomImpresora = "" Then
                 Mensaje("No ha seleccionado una impresora")
+                msg.Dispose()
                 Exit Sub
             Else
                 PrintReport(nomImpresora)
