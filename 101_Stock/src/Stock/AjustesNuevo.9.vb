@@ -13,6 +13,7 @@ Partial Public Class AjustesNuevo
         If msg.DialogResult = Windows.Forms.DialogResult.Yes Then
             If nomImpresora = "" Then
                 Mensaje("No ha seleccionado una impresora", WinPopup1)
+                msg.Dispose()
                 Exit Sub
             End If
             PrintReport(nomImpresora)
