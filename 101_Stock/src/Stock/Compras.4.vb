@@ -350,6 +350,7 @@ Partial Public Class Compras
             ' set also stops here.
             If (nomImpresora = "") Then
                 Mensaje("No ha seleccionado una impresora")
+                evento.Dispose()
                 Exit Sub
             Else
                 PrintReport(nomImpresora)
