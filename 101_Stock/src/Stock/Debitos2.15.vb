@@ -375,6 +375,7 @@ Partial Public Class Debitos2
             End If
             If nomImpresora = "" Then
                 Mensaje("No ha seleccionado una impresora")
+                imp.Dispose()
                 Exit Sub
             Else
                 Impfactura(nomImpresora)
