@@ -484,6 +484,7 @@ Partial Public Class Devolucion_Telveza
             ' An empty printer name exits before any report is built.
             If nomImpresora = "" Then
                 Mensaje("No ha seleccionado una impresora")
+                sentMensaje.Dispose()
                 Exit Sub
             End If
             ' When the document type is electronic (ELECTRONICO returns 1), nothing is printed
