@@ -420,6 +420,7 @@ Partial Public Class EntregaMercaderiaRemision
             End If
             If nomImpresora = "" Then
                 Mensaje("No ha seleccionado una impresora")
+                l.Dispose()
                 Exit Sub
             End If
 
