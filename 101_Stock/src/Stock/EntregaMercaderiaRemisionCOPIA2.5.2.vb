@@ -326,6 +326,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
 
             If Principal.nomImpresora = "" Then
                 Mensaje("No ha seleccionado una impresora")
+                vent.Dispose()
                 Exit Sub
             Else
                 PrintReport(Principal.nomImpresora)
