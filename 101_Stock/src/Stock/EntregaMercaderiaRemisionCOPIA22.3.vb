@@ -187,6 +187,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
             End If
             If Principal.nomImpresora = "" Then
                 Mensaje("No ha seleccionado una impresora")
+                r.Dispose()
                 Exit Sub
             End If
             PrintReport(Principal.nomImpresora)
