@@ -588,6 +588,7 @@ Namespace stock
                 ' from an earlier print is used.
                 If nomImpresora = "" Then
                     Mensaje("No ha seleccionado una impresora")
+                    f1.Dispose()
                     Exit Sub
                 End If
                 Call PrintReport(nomImpresora)
