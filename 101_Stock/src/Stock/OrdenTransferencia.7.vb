@@ -492,6 +492,7 @@ Partial Public Class OrdenTransferencia
             End If
             If Principal.nomImpresora = "" Then
                 Mensaje("No ha seleccionado una impresora")
+                f.Dispose()
                 Exit Sub
             End If
 
