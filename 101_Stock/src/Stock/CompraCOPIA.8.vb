@@ -30,6 +30,7 @@ Partial Public Class CompraCOPIA
         Else
             Mensaje("Comprobante no Impreso...", WinPopup1)
         End If
+        mensajeimp.Dispose()
     End Sub
 
     Private Sub ImprimirOrdenPago()
