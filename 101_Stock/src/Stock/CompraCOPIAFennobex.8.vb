@@ -35,6 +35,7 @@ Partial Public Class CompraCOPIAFennobex
         Else
             Principal.Mensaje("Comprobante no Impreso...", WinPopup1)
         End If
+        II.Dispose()
 
     End Sub
 
