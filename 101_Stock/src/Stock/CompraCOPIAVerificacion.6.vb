@@ -319,6 +319,7 @@ Partial Public Class CompraCOPIAVerificacion
         Else
             Mensaje("Comprobante no Impreso...", WinPopup1)
         End If
+        frmMsg.Dispose()
 
     End Sub
     Private Sub ImprimirOrdenPago()
