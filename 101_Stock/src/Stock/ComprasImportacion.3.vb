@@ -381,6 +381,7 @@ Partial Public Class ComprasImportacion
         Else
             Mensaje("Comprobante no Impreso...")
         End If
+        frm.Dispose()
     End Sub
 
     ''' <summary>
