@@ -187,8 +187,10 @@ Partial Public Class OrdenProduccion
         Forma.ShowDialog()
         If Forma.DialogResult <> Windows.Forms.DialogResult.Yes Then
             Mensaje("Comprobante no Impreso...")
+            Forma.Dispose()
             Exit Sub
         End If
+        Forma.Dispose()
         Dim Cambiar As New Funcion.Sistema
         Dim Func As New SentInformes.Informes
         Dim Form As New VerInformes
