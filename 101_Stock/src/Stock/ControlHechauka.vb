@@ -204,9 +204,6 @@ Partial Public Class ControlHechauka
         End If
         Me.FlatComboBox1.Focus()
     End Sub
-    Private Sub LeerOtroT()
-        Leerotro(directorio)
-    End Sub
     Private Function SeleccionarDirectorio() As Boolean
         'Mostrar el diálogo para buscar la ruta
 

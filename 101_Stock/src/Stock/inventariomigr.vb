@@ -32,7 +32,6 @@ Partial Public Class inventariomigr
     Dim _25, _26, _27 As String
     Dim Color1 As String
     Dim Color2 As String
-    Dim HojasLeidas As New System.Collections.Generic.List(Of String)
 
     Public Sub New()
         MyBase.New()
@@ -132,37 +131,14 @@ Partial Public Class inventariomigr
 
         If directorio = "" Then
         Else
-            ' Join holds this handler until the sheet list is filled, so the combo has its items
-            ' before it gets focus.
-            Dim Tarea2 As New System.Threading.Thread(AddressOf Me.LeerOtroT)
-            Tarea2.Start()
-            Tarea2.Join()
-            Call CargarHojas()
+            ' The sheet names are read on the UI thread, so the combo has its items before it gets
+            ' focus.
+            Call Leerotro(directorio)
             Me.Refresh()
 
         End If
 
         FlatComboBox1.Focus()
-
-    End Sub
-
-    Private Sub LeerOtroT()
-
-        HojasLeidas.Clear()
-        Call Leerotro(directorio)
-
-    End Sub
-
-    Private Sub CargarHojas()
-
-        For Each nombre As String In HojasLeidas
-            Me.FlatComboBox1.Items.Add(nombre)
-        Next
-        ' Every workbook has at least one sheet, so index 0 exists once the file has opened.
-        If HojasLeidas.Count > 0 Then
-            Me.FlatComboBox1.SelectedIndex = 0
-        End If
-        HojasLeidas.Clear()
 
     End Sub
 
@@ -187,7 +163,7 @@ Partial Public Class inventariomigr
 
     Private Sub Leerotro(ByVal PathLibro As String)
         On Error GoTo errsub
-        If Not Me.InvokeRequired Then Me.Refresh()
+        Me.Refresh()
 
         Dim appxls As Object = CreateObject("Excel.Application")
         Dim libroxls As Object
@@ -211,7 +187,7 @@ Partial Public Class inventariomigr
 
                 libroxls.Select()
 
-                HojasLeidas.Add(libroxls.Name)
+                Me.FlatComboBox1.Items.Add(libroxls.Name)
 
             Next i
 
@@ -223,6 +199,9 @@ Partial Public Class inventariomigr
 
         libroxls = Nothing
         appxls = Nothing
+
+        ' Every workbook has at least one sheet, so index 0 exists once the file has opened.
+        Me.FlatComboBox1.SelectedIndex = 0
 
         Exit Sub
 
@@ -597,10 +576,7 @@ errsub:
         If directorio = "" Then
         Else
             FlatComboBox1.Items.Clear()
-            Dim Tarea2 As New System.Threading.Thread(AddressOf Me.LeerOtroT)
-            Tarea2.Start()
-            Tarea2.Join()
-            Call CargarHojas()
+            Call Leerotro(directorio)
             Me.Refresh()
         End If
 

@@ -177,9 +177,6 @@ Partial Public Class productosplanilla
         End If
         FlatComboBox1.Focus()
     End Sub
-    Private Sub LeerOtroT()
-        Leerotro(directorio)
-    End Sub
     Private Function SeleccionarDirectorio() As Boolean
 
         Archivos = New OpenFileDialog
@@ -992,7 +989,6 @@ ErrLeer:
     ''' stays unresponsive while Excel runs.
     ''' </summary>
     Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
-        Dim t1 As System.Threading.Thread
         directorio = TextBox1.Text
         If directorio <> "" Then
 

@@ -115,9 +115,6 @@ Partial Public Class productosprecio
         End If
         FlatComboBox1.Focus()
     End Sub
-    Private Sub LeerOtroT()
-        Leerotro(directorio)
-    End Sub
     'en primer lugar
     Private Function SeleccionarDirectorio() As Boolean
         Archivos = New OpenFileDialog
