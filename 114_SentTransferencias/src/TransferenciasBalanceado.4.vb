@@ -42,8 +42,8 @@ Partial Public Class TransferenciasBalanceado
                 ' The old quantity is reversed against the branches stored on the saved header,
                 ' not the new sucursalorigen and sucursaldestino. This returns stock to the
                 ' branches it was actually moved between, even when the edit changes the branches.
-                sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + " & cantidad_anterior & " WHERE CODSUCURSAL = " & dtdetanterior.Rows(i).Item("SUCURSALORIGEN") & " AND CODPRODUCTO = " & dtdetanterior.Rows(i).Item("CODPRODUCTO") & " " & vbNewLine
-                sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - " & cantidad_anterior & " WHERE CODSUCURSAL = " & dtdetanterior.Rows(i).Item("SUCURSALDESTINO") & " AND CODPRODUCTO = " & dtdetanterior.Rows(i).Item("CODPRODUCTO") & " " & vbNewLine
+                sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + " & cantidad_anterior & " WHERE CODSUCURSAL = " & dtdetanterior.Rows(i).Item("SUCURSALORIGEN") & " AND CODPRODUCTO = " & dtdetanterior.Rows(i).Item("CODPRODUCTO") & " AND CODSUCLOTE IS NULL " & vbNewLine
+                sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - " & cantidad_anterior & " WHERE CODSUCURSAL = " & dtdetanterior.Rows(i).Item("SUCURSALDESTINO") & " AND CODPRODUCTO = " & dtdetanterior.Rows(i).Item("CODPRODUCTO") & " AND CODSUCLOTE IS NULL " & vbNewLine
 
             Next
 
@@ -106,16 +106,16 @@ Partial Public Class TransferenciasBalanceado
                 If existe = 0 Then
                     ' @FECHATRANSFERENCIA is reused here as the new row's last-inventory date, so
                     ' the header parameter must stay in the command.
-                    sql = sql & " INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) VALUES (" & pProducto & ", " & sucursalorigen & ",-" & pCantidad & ", 0,  @FECHATRANSFERENCIA,GETDATE())" & " " & vbNewLine
+                    sql = sql & " IF NOT EXISTS (SELECT 1 FROM PRODUCTOSUCURSAL WHERE CODSUCURSAL = " & sucursalorigen & " AND CODPRODUCTO = " & pProducto & " AND CODSUCLOTE IS NULL) INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) VALUES (" & pProducto & ", " & sucursalorigen & ",-" & pCantidad & ", 0,  @FECHATRANSFERENCIA,GETDATE())" & " ELSE UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - " & pCantidad & " WHERE CODSUCURSAL = " & sucursalorigen & " AND CODPRODUCTO = " & pProducto & " AND CODSUCLOTE IS NULL " & vbNewLine
                 Else
-                    sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - " & pCantidad & " WHERE CODSUCURSAL = " & sucursalorigen & " AND CODPRODUCTO = " & pProducto & " " & vbNewLine
+                    sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - " & pCantidad & " WHERE CODSUCURSAL = " & sucursalorigen & " AND CODPRODUCTO = " & pProducto & " AND CODSUCLOTE IS NULL " & vbNewLine
                 End If
                 existe = 0
                 existe = funcion.Validar_Tabla("CODPRODUCTO", "PRODUCTOSUCURSAL", "CODSUCURSAL", "" & sucursaldestino & "' AND CODPRODUCTO = " & codigo_producto & " ---", codigo_empresa)
                 If existe = 0 Then
-                    sql = sql & " INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) VALUES (" & pProducto & ", " & sucursaldestino & "," & pCantidad & " , 0, @FECHATRANSFERENCIA, GETDATE())" & " " & vbNewLine
+                    sql = sql & " IF NOT EXISTS (SELECT 1 FROM PRODUCTOSUCURSAL WHERE CODSUCURSAL = " & sucursaldestino & " AND CODPRODUCTO = " & pProducto & " AND CODSUCLOTE IS NULL) INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) VALUES (" & pProducto & ", " & sucursaldestino & "," & pCantidad & " , 0, @FECHATRANSFERENCIA, GETDATE())" & " ELSE UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + " & pCantidad & " WHERE CODSUCURSAL = " & sucursaldestino & " AND CODPRODUCTO = " & pProducto & " AND CODSUCLOTE IS NULL " & vbNewLine
                 Else
-                    sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + " & pCantidad & " WHERE CODSUCURSAL = " & sucursaldestino & " AND CODPRODUCTO = " & pProducto & " " & vbNewLine
+                    sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + " & pCantidad & " WHERE CODSUCURSAL = " & sucursaldestino & " AND CODPRODUCTO = " & pProducto & " AND CODSUCLOTE IS NULL " & vbNewLine
                 End If
 
             Next
@@ -155,8 +155,8 @@ Partial Public Class TransferenciasBalanceado
 
     Function DsRecorrerCodigo(ByVal codigo_empresa As Long) As DataTable
 
-        ' The same DataTable instance is returned on every call. Any error is swallowed, and the
-        ' table then comes back empty because its rows were already cleared.
+        ' The same DataTable instance is returned on every call. Any error is shown to the user,
+        ' and the table then comes back empty because its rows were already cleared.
         dtCodigo.Rows.Clear()
         ser.Abrir(sqlc)
 
@@ -170,6 +170,7 @@ Partial Public Class TransferenciasBalanceado
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCodigo)
         Catch ex As Exception
+            MsgBox("Error" & vbNewLine & ex.Message)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -320,7 +321,9 @@ Partial Public Class TransferenciasBalanceado
         Catch ex As Exception
             Return CDec(0)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then
+                dr.Close()
+            End If
             ser.Cerrar(sqlc)
         End Try
     End Function
