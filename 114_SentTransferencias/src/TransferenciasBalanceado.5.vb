@@ -52,15 +52,15 @@ Partial Public Class TransferenciasBalanceado
 
                 cmd.CommandText = sql
                 cmd.Parameters.Clear()
-                cmd.Parameters.AddWithValue("@pNumTicketBal", NUMTICKETBAL)
+                cmd.Parameters.AddWithValue("@pNumTicketBal", NUMTICKETBAL.Trim())
                 ' AddWithValue with Nothing leaves the parameter unsupplied and the batch
                 ' fails, so a missing date is sent as an empty string. The other arguments are
                 ' trimmed, so Nothing there throws before the batch runs and goes through the
                 ' rollback path.
                 cmd.Parameters.AddWithValue("@pFecha", If(FECHA, String.Empty))
-                cmd.Parameters.AddWithValue("@pNumBascula", NUMBASCULA)
-                ' The lookup above matches the untrimmed values while the inserted row stores
-                ' these trimmed ones, so both pairs have to be kept in step.
+                cmd.Parameters.AddWithValue("@pNumBascula", NUMBASCULA.Trim())
+                ' The lookup above and the inserted row both use the trimmed values, so both
+                ' pairs have to be kept in step.
                 cmd.Parameters.AddWithValue("@pNumBasculaT", NUMBASCULA.Trim())
                 cmd.Parameters.AddWithValue("@pNumTicketBalT", NUMTICKETBAL.Trim())
                 cmd.Parameters.AddWithValue("@pEmpOrigen", EMPORINGEN.Trim())
@@ -106,6 +106,7 @@ Partial Public Class TransferenciasBalanceado
                 myTrans.Commit()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                cod = 0
                 Try
                     myTrans.Rollback("insertarBascula")
                 Catch ex3 As SqlException
