@@ -315,9 +315,9 @@ Partial Public Class TransferenciasBalanceado
 
                     End If
                 Else
-                    ' Without a lot only the costs grow. Quantities and COSTOINICIAL stay
-                    ' unchanged.
-                    sql = " UPDATE PRODUCCIONPOLLO SET COSTOACTUAL = COSTOACTUAL + " & NuevoCostoStr & " WHERE CODPRODUCCION = " & CodProduccion & vbCrLf & _
+                    ' Without a lot COSTOACTUAL is set and COSTOPPALCIERRE grows. Quantities and
+                    ' COSTOINICIAL stay unchanged.
+                    sql = " UPDATE PRODUCCIONPOLLO SET COSTOACTUAL = " & NuevoCostoStr & " WHERE CODPRODUCCION = " & CodProduccion & vbCrLf & _
    " UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE + " & NuevoCostoStr & " WHERE CODPRODUCTO = " & CODPOLLITO & " AND CODSUCLOTE IS NULL AND CODSUCURSAL = " & SucursalDestino
                 End If
 
