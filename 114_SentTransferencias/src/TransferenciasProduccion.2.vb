@@ -320,7 +320,7 @@ Partial Public Class TransferenciasProduccion
                         "	        VALUES(@CODPRODUCTO,@CODSUCURSAL,@CANTIDAD,0,@FECHA,NULL,GETDATE(),0,NULL, NULL )  " & vbCrLf &
                         "END "
 
-                ElseIf CodLote = CodLoteOrigen Then
+                ElseIf CodLote = CodLoteOrigen And CodLote <> "NULL" Then
 
                     ' Origin and destination share one lot code. Stock moves between the two
                     ' branches' rows for that lot, and either row is created when missing
@@ -561,7 +561,7 @@ Partial Public Class TransferenciasProduccion
                     ' the batch's own COTIZACION1, for example 100 × 2 / 4 = 50.
                     If CodMoneda <> monedaproduccion Then
                         cotsobre = funcion.Descripcion_Tabla("COTIZACION1", "PRODUCCIONGALLINA", "CODPRODUCCION", codproducc, CodEmpresa)
-                        importe_total = (System.Convert.ToDouble(importe_total) * Cotizacion1) / (System.Convert.ToDouble(cotsobre))
+                        importe_total = (System.Convert.ToDouble(importe_total) * Double.Parse(Cotizacion1, CultureInfo.InvariantCulture)) / (System.Convert.ToDouble(cotsobre))
                     End If
                     ' The total is spread over the current headcount: 550 over 1000 birds adds
                     ' 0.55 per bird. With a zero or negative headcount, the whole total is added
@@ -635,7 +635,7 @@ Partial Public Class TransferenciasProduccion
                     Next
                     If CodMoneda <> monedaproduccion Then
                         cotsobre = funcion.Descripcion_Tabla("COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", codproduccionpollo, CodEmpresa)
-                        importe_total = (System.Convert.ToDouble(importe_total) * Cotizacion1) / (System.Convert.ToDouble(cotsobre))
+                        importe_total = (System.Convert.ToDouble(importe_total) * Double.Parse(Cotizacion1, CultureInfo.InvariantCulture)) / (System.Convert.ToDouble(cotsobre))
                     End If
                     If cantidad_actual_prod > 0 Then
                         importe_total = importe_total / cantidad_actual_prod
@@ -693,7 +693,7 @@ Partial Public Class TransferenciasProduccion
                     'si la cantidad actual es cero o negativo existe un problema de saldos 
                     'pero no se inicia la produccion o no existe una produccion de consumo de pollos
                     For i As Integer = 0 To detalles.Rows.Count - 1
-                        If detalles.Rows(0).Item("CodProducto") = CODPOLLO Then
+                        If detalles.Rows(i).Item("CodProducto") = CODPOLLO Then
                             cantidad_det = (detalles.Rows(i).Item("Cantidad"))
                             cant = Math.Round(cantidad_det, 5).ToString
                             cant = cant.Replace(".", "")
@@ -748,7 +748,7 @@ Partial Public Class TransferenciasProduccion
                     'si la cantidad actual es cero o negativo existe un problema de saldos 
                     'pero no se inicia la produccion o no existe una produccion de consumo de pollos
                     For i As Integer = 0 To detalles.Rows.Count - 1
-                        If detalles.Rows(0).Item("CodProducto") = CODPOLLO Then
+                        If detalles.Rows(i).Item("CodProducto") = CODPOLLO Then
                             cantidad_det = (detalles.Rows(i).Item("Cantidad"))
                             cant = Math.Round(cantidad_det, 5).ToString
                             cant = cant.Replace(".", "")
@@ -808,7 +808,7 @@ Partial Public Class TransferenciasProduccion
 
 
                 '---------------PRODUCCION POLLO
-                If CodLote <> "0" Then
+                If CodLoteOrigen <> "NULL" Then
                     codproduccionpollo = funcion.Validar_Tabla("CODPRODUCCION", "PRODUCCIONPOLLO", "FECHAFIN IS NULL AND CODSUCLOTE = " & CodLoteOrigen & " AND CODSUCURSAL", SucursalOrigen, CodEmpresa)
                 Else
                     codproduccionpollo = funcion.Validar_Tabla("CODPRODUCCION", "PRODUCCIONPOLLO", "FECHAFIN IS NULL AND CODSUCLOTE IS NULL AND CODSUCURSAL", SucursalOrigen, CodEmpresa)
@@ -846,7 +846,7 @@ Partial Public Class TransferenciasProduccion
                 Next
                 If CodMoneda <> monedaproduccion Then
                     cotsobre = funcion.Descripcion_Tabla("COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", codproduccionpollo, CodEmpresa)
-                    costo_total = (System.Convert.ToDouble(importe_total) * Cotizacion1) / (System.Convert.ToDouble(cotsobre))
+                    costo_total = (System.Convert.ToDouble(importe_total) * Double.Parse(Cotizacion1, CultureInfo.InvariantCulture)) / (System.Convert.ToDouble(cotsobre))
                 Else
                     costo_total = importe_total
                 End If
@@ -856,10 +856,10 @@ Partial Public Class TransferenciasProduccion
                 cant = Math.Round(costo_total, 5).ToString
                 cant = cant.Replace(".", "")
                 cant = cant.Replace(",", ".")
-                If CodLote <> "0" Then
+                If CodLoteOrigen <> "NULL" Then
                     sql = ""
                     sql = " UPDATE PRODUCCIONPOLLO SET COSTOACTUAL = COSTOACTUAL - " & cant & " WHERE CODPRODUCCION = " & codproduccionpollo & vbCrLf &
-                    " UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE - " & cant & " WHERE CODPRODUCTO = " & CODPOLLITO & " AND CODSUCURSAL = " & SucursalOrigen & " AND CODSUCLOTE = " & CodLote
+                    " UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE - " & cant & " WHERE CODPRODUCTO = " & CODPOLLITO & " AND CODSUCURSAL = " & SucursalOrigen & " AND CODSUCLOTE = " & CodLoteOrigen
                 Else
                     sql = ""
                     sql = " UPDATE PRODUCCIONPOLLO SET COSTOACTUAL = COSTOACTUAL - " & cant & " WHERE CODPRODUCCION = " & codproduccionpollo & vbCrLf &
@@ -1021,15 +1021,15 @@ Partial Public Class TransferenciasProduccion
                 For i As Integer = 0 To detalles.Rows.Count - 1
                     If detalles.Rows(i).Item("CodProducto") <> CODPOLLITO And detalles.Rows(i).Item("CodProducto") <> CODPOLLO Then
                         num_det_prod = num_det_prod + 1
+                        costo_total = costo_total + CDec(detalles.Rows(i).Item("Cantidad")) * CDec(detalles.Rows(i).Item("CostoPromedio"))
                         cant_det = cant_det + CDec(detalles.Rows(i).Item("Cantidad"))
                         costo_p = costo_p + CDec(detalles.Rows(i).Item("CostoPromedio"))
 
                     End If
                 Next
 
-                ' Sum of costs times sum of quantities, not the sum of the row products. Rows of
-                ' 10 at 2 and 5 at 4 give 6 × 15 = 90.
-                costo_det_calc = (costo_p * cant_det)
+                ' Sum of the row products. Rows of 10 at 2 and 5 at 4 give 20 + 20 = 40.
+                costo_det_calc = costo_total
 
                 cant = Math.Round(costo_det_calc, 5).ToString
                 cant = cant.Replace(".", "")
@@ -1137,7 +1137,7 @@ Partial Public Class TransferenciasProduccion
                     Next
                     If CodMoneda <> monedaproduccion Then
                         cotsobre = funcion.Descripcion_Tabla("COTIZACION1", "PRODUCCIONGALLINA", "CODPRODUCCION", codproducc, CodEmpresa)
-                        importe_total = (System.Convert.ToDouble(importe_total) * Cotizacion1) / (System.Convert.ToDouble(cotsobre))
+                        importe_total = (System.Convert.ToDouble(importe_total) * Double.Parse(Cotizacion1, CultureInfo.InvariantCulture)) / (System.Convert.ToDouble(cotsobre))
                     End If
                     ' A zero headcount throws here and rolls back the transfer.
                     importe_total = importe_total / cantidad_actual_prod
@@ -1192,7 +1192,7 @@ Partial Public Class TransferenciasProduccion
                     Next
                     If CodMoneda <> monedaproduccion Then
                         cotsobre = funcion.Descripcion_Tabla("COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", codproducc, CodEmpresa)
-                        importe_total = (System.Convert.ToDouble(importe_total) * Cotizacion1) / (System.Convert.ToDouble(cotsobre))
+                        importe_total = (System.Convert.ToDouble(importe_total) * Double.Parse(Cotizacion1, CultureInfo.InvariantCulture)) / (System.Convert.ToDouble(cotsobre))
                     End If
                     importe_total = importe_total / cantidad_actual_prod
                     cant = Math.Round(importe_total, 5).ToString
@@ -1305,7 +1305,7 @@ Partial Public Class TransferenciasProduccion
                     ' converted and used below.
                     If CodMoneda <> monedaproduccion Then
                         cotsobre = funcion.Descripcion_Tabla("COTIZACION1", "PRODUCCIONGALLINA", "CODPRODUCCION", codproducc, CodEmpresa)
-                        costo_det = (System.Convert.ToDouble(costo_det) * Cotizacion1) / (System.Convert.ToDouble(cotsobre))
+                        costo_det = (System.Convert.ToDouble(costo_det) * Double.Parse(Cotizacion1, CultureInfo.InvariantCulture)) / (System.Convert.ToDouble(cotsobre))
                     End If
 
                     ' First entry into an empty batch. The per-bird cost is the bird's own cost
@@ -1410,7 +1410,7 @@ Partial Public Class TransferenciasProduccion
                     Next
                     If CodMoneda <> monedaproduccion Then
                         cotsobre = funcion.Descripcion_Tabla("COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", codproducc, CodEmpresa)
-                        costo_det = (System.Convert.ToDouble(costo_det) * Cotizacion1) / (System.Convert.ToDouble(cotsobre))
+                        costo_det = (System.Convert.ToDouble(costo_det) * Double.Parse(Cotizacion1, CultureInfo.InvariantCulture)) / (System.Convert.ToDouble(cotsobre))
                     End If
                     ' A zero headcount takes the first-entry formula; a negative one takes neither
                     ' branch, and costo_total stays 0.
