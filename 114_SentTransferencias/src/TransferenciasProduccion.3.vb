@@ -95,7 +95,7 @@ Partial Public Class TransferenciasProduccion
 
             sql = ""
             sql = "DECLARE @EXISTE INTEGER, @CONDICION INTEGER, @NUMEROCOMPROBANTE VARCHAR(25), @NUMORDEN VARCHAR(25), @CODIGO AS NUMERIC(18)" & _
-                  " SET @CODIGO = (SELECT ISNULL(MAX(CODTRANSFERENCIA), 0) + 1 FROM TRANFERENCIA)" & _
+                  " SET @CODIGO = (SELECT ISNULL(MAX(CODTRANSFERENCIA), 0) + 1 FROM TRANFERENCIA WITH (UPDLOCK, HOLDLOCK))" & _
                   " SET @CONDICION = 10 SET @NUMORDEN = " & LiteralTexto(NumeroComprobante) & " " & _
                   "/*(SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & CodEmpresa & " AND D.CODSUCURSAL = " & codSucursalPertenece & " AND D.IP = @IP AND D.CODCOMPROBANTE = " & TipoComprobante & ")*/" & _
                   " WHILE @CONDICION = 10 " & _
@@ -497,7 +497,7 @@ Partial Public Class TransferenciasProduccion
 
                     If CodMoneda <> CodMonedaProduccion Then
                         cotizacionProduccion = CDec(funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONGALLINA", "CODPRODUCCION", CodProduccion, CodEmpresa))
-                        costoAgregarProducto = costoAgregarProducto * Cotizacion1 / cotizacionProduccion
+                        costoAgregarProducto = costoAgregarProducto * Decimal.Parse(Cotizacion1, CultureInfo.InvariantCulture) / cotizacionProduccion
                     End If
 
                     If cantidadActualProduccion > 0 Then
@@ -624,7 +624,7 @@ Partial Public Class TransferenciasProduccion
                     lineaNumero = funcion.Validar_Tabla("LINEANUMERO + 1", "PRODUCCIONGALLINADETALLE", "CODPRODUCCION = " & CodProduccion & " ---", CodProduccion, CodEmpresa)
                     cantidadActualProduccion = CDec(funcion.Descripcion_Tabla("''), (CANTIDADACTUAL", "PRODUCCIONGALLINA", "CODPRODUCCION", CodProduccion, CodEmpresa))
                     For I As Int32 = 0 To detalles.Rows.Count - 1
-                        If detalles.Rows(0).Item("CodProducto") = CODPOLLO Then
+                        If detalles.Rows(I).Item("CodProducto") = CODPOLLO Then
                             cantidadProductoActual = CDec(detalles.Rows(I).Item("Cantidad"))
                             cantidadProductoActualString = Math.Round(cantidadProductoActual, 5).ToString()
                             cantidadProductoActualString = cantidadProductoActualString.Replace(".", "")
@@ -703,7 +703,7 @@ Partial Public Class TransferenciasProduccion
                     lineaNumero = funcion.Validar_Tabla("LINEANUMERO + 1", "PRODUCCIONPOLLODETALLE", "CODPRODUCCION = " & CodProduccion & " ---", CodProduccion, CodEmpresa)
                     cantidadActualProduccion = CDec(funcion.Descripcion_Tabla("''), (CANTIDADACTUAL", "PRODUCCIONPOLLO", "CODPRODUCCION", CodProduccion, CodEmpresa))
                     For I As Int32 = 0 To detalles.Rows.Count - 1
-                        If detalles.Rows(0).Item("CodProducto") = CODPOLLO Then
+                        If detalles.Rows(I).Item("CodProducto") = CODPOLLO Then
                             cantidadProductoActual = CDec(detalles.Rows(I).Item("Cantidad"))
                             cantidadProductoActualString = Math.Round(cantidadProductoActual, 5).ToString()
                             cantidadProductoActualString = cantidadProductoActualString.Replace(".", "")
@@ -754,7 +754,7 @@ Partial Public Class TransferenciasProduccion
             If actualizarProduccionDevolucion Then
 
                 Dim CodProduccion As Long
-                If CodLote <> "0" Then
+                If CodLoteOrigen <> "NULL" Then
                     CodProduccion = funcion.Validar_Tabla("CODPRODUCCION", "PRODUCCIONPOLLO", "FECHAFIN IS NULL AND CODSUCLOTE = " & CodLoteOrigen & " AND CODSUCURSAL", SucursalOrigen, CodEmpresa)
                 Else
                     CodProduccion = funcion.Validar_Tabla("CODPRODUCCION", "PRODUCCIONPOLLO", "FECHAFIN IS NULL AND CODSUCLOTE IS NULL AND CODSUCURSAL", SucursalOrigen, CodEmpresa)
@@ -805,15 +805,17 @@ Partial Public Class TransferenciasProduccion
                     costoAgregarProducto = costoAgregarProducto * Cotizacion1 / cotizacionProduccion
                 End If
 
-                costoAgregarProducto = costoAgregarProducto / cantidadActualProduccion
+                If cantidadActualProduccion > 0 Then
+                    costoAgregarProducto = costoAgregarProducto / cantidadActualProduccion
+                End If
                 Dim CostoProductoActualAgregarString As String = Math.Round(costoAgregarProducto, 5).ToString()
                 CostoProductoActualAgregarString = CostoProductoActualAgregarString.Replace(".", "")
                 CostoProductoActualAgregarString = CostoProductoActualAgregarString.Replace(",", ".")
 
-                If CodLote <> "0" Then
+                If CodLoteOrigen <> "NULL" Then
                     sql = ""
                     sql = " UPDATE PRODUCCIONPOLLO SET COSTOACTUAL = COSTOACTUAL - " & CostoProductoActualAgregarString & " WHERE CODPRODUCCION = " & CodProduccion & vbCrLf & _
-                    " UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE - " & CostoProductoActualAgregarString & " WHERE CODPRODUCTO = " & CODPOLLITO & " AND CODSUCURSAL = " & SucursalOrigen & " AND CODSUCLOTE = " & CodLote
+                    " UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE - " & CostoProductoActualAgregarString & " WHERE CODPRODUCTO = " & CODPOLLITO & " AND CODSUCURSAL = " & SucursalOrigen & " AND CODSUCLOTE = " & CodLoteOrigen
 
                 Else
                     sql = ""
@@ -938,12 +940,12 @@ Partial Public Class TransferenciasProduccion
                 For I As Int32 = 0 To detalles.Rows.Count - 1
                     If detalles.Rows(I).Item("CodProducto") <> CODPOLLITO And detalles.Rows(I).Item("CodProducto") <> CODPOLLO Then
                         cantidadProducto = cantidadProducto + 1
+                        costoTotalTransferencia = costoTotalTransferencia + CDec(detalles.Rows(I).Item("Cantidad")) * CDec(detalles.Rows(I).Item("CostoPromedio"))
                         cantidadTransferencia = cantidadTransferencia + CDec(detalles.Rows(I).Item("Cantidad"))
                         costoUnitarioTransferencia = costoUnitarioTransferencia + CDec(detalles.Rows(I).Item("CostoPromedio"))
                     End If
                 Next
 
-                costoTotalTransferencia = costoUnitarioTransferencia * cantidadTransferencia
 
                 CostoTotalTransferenciaString = Math.Round(costoTotalTransferencia, 5).ToString()
                 CostoTotalTransferenciaString = CostoTotalTransferenciaString.Replace(".", "")
@@ -1053,7 +1055,9 @@ Partial Public Class TransferenciasProduccion
                         cotizacionProduccion = CDec(funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONGALLINA", "CODPRODUCCION", CodProduccion, CodEmpresa))
                         costoTotal = costoTotal * Cotizacion1 / cotizacionProduccion
                     End If
-                    costoTotal = costoTotal / cantidadActualProduccion
+                    If cantidadActualProduccion > 0 Then
+                        costoTotal = costoTotal / cantidadActualProduccion
+                    End If
                     CostoTotalString = Math.Round(costoTotal, 5).ToString()
                     CostoTotalString = CostoTotalString.Replace(".", "")
                     CostoTotalString = CostoTotalString.Replace(",", ".")
@@ -1116,7 +1120,9 @@ Partial Public Class TransferenciasProduccion
                         cotizacionProduccion = CDec(funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", CodProduccion, CodEmpresa))
                         costoTotal = costoTotal * Cotizacion1 / cotizacionProduccion
                     End If
-                    costoTotal = costoTotal / cantidadActualProduccion
+                    If cantidadActualProduccion > 0 Then
+                        costoTotal = costoTotal / cantidadActualProduccion
+                    End If
                     CostoTotalString = Math.Round(costoTotal, 5).ToString()
                     CostoTotalString = CostoTotalString.Replace(".", "")
                     CostoTotalString = CostoTotalString.Replace(",", ".")
