@@ -71,9 +71,9 @@ Partial Public Class TransferenciasProduccion
 
                 ' This undoes the old movement by adding back to the old origin and taking away
                 ' from the old destination. With no old lines, nothing is reversed.
-                sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + " & cant_String & " WHERE CODSUCURSAL = " & dtDetAnterior.Rows(i).Item("SUCURSALORIGEN") & " AND CODPRODUCTO = " & dtDetAnterior.Rows(i).Item("CODPRODUCTO") & " " & vbNewLine
+                sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + " & cant_String & " WHERE CODSUCURSAL = " & dtDetAnterior.Rows(i).Item("SUCURSALORIGEN") & " AND CODPRODUCTO = " & dtDetAnterior.Rows(i).Item("CODPRODUCTO") & " AND CODSUCLOTE IS NULL " & vbNewLine
 
-                sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - " & cant_String & " WHERE CODSUCURSAL = " & dtDetAnterior.Rows(i).Item("SUCURSALDESTINO") & " AND CODPRODUCTO = " & dtDetAnterior.Rows(i).Item("CODPRODUCTO") & " " & vbNewLine
+                sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - " & cant_String & " WHERE CODSUCURSAL = " & dtDetAnterior.Rows(i).Item("SUCURSALDESTINO") & " AND CODPRODUCTO = " & dtDetAnterior.Rows(i).Item("CODPRODUCTO") & " AND CODSUCLOTE IS NULL " & vbNewLine
 
             Next
 
@@ -91,6 +91,7 @@ Partial Public Class TransferenciasProduccion
 
             Dim codigo_promedio As Integer
             Dim parametros As New List(Of SqlParameter)
+            Dim pendientes As New List(Of String)
 
             For i = 0 To rows_det
 
@@ -128,7 +129,7 @@ Partial Public Class TransferenciasProduccion
                 ' A result of 0 means no PRODUCTOSUCURSAL row exists yet, so an INSERT is written
                 ' instead of an UPDATE. The check runs as each line is added, before any statement
                 ' of the batch has run.
-                codigo_promedio = funcion.Validar_Tabla("CODPRODUCTO", "PRODUCTOSUCURSAL", "CODSUCURSAL", sucursalorigen & "' AND CODPRODUCTO = " & codProducto & " ---", codigo_empresa)
+                codigo_promedio = funcion.Validar_Tabla("CODPRODUCTO", "PRODUCTOSUCURSAL", "CODSUCURSAL", sucursalorigen & "' AND CODPRODUCTO = " & codProducto & " AND CODSUCLOTE IS NULL ---", codigo_empresa)
                 'asigna el valor a variable cant_String para la transaccion
                 cant_String = detalles.Rows(i).Item("Cantidad")
                 'Elimina punto y reemplaza la coma por punto para asignar a la consulta sql
@@ -136,27 +137,29 @@ Partial Public Class TransferenciasProduccion
                 cant_String = cant_String.Replace(",", ".")
 
                 'si no hay el producto por sucursal
-                If codigo_promedio = 0 Then
+                If codigo_promedio = 0 AndAlso Not pendientes.Contains(sucursalorigen & "|" & codProducto) Then
 
                     ' A new origin row starts at minus the transferred quantity, with
                     ' ULTIMOINVENTARIO set to the transfer date.
                     sql = sql & " INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) VALUES (" & codProducto & ", " & sucursalorigen & ",-" & pCantidad & ", 0,  @FECHATRANSFERENCIA,GETDATE())" & " " & vbNewLine
+                    pendientes.Add(sucursalorigen & "|" & codProducto)
 
                 Else
-                    sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - " & pCantidad & " WHERE CODSUCURSAL = " & sucursalorigen & " AND CODPRODUCTO = " & codProducto & " " & vbNewLine
+                    sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - " & pCantidad & " WHERE CODSUCURSAL = " & sucursalorigen & " AND CODPRODUCTO = " & codProducto & " AND CODSUCLOTE IS NULL " & vbNewLine
 
                 End If
 
                 'VALIDA PRODUCTOPORSUCURSAL PARA LA SUCURSAL DESTINO
                 codigo_promedio = 0
-                codigo_promedio = funcion.Validar_Tabla("CODPRODUCTO", "PRODUCTOSUCURSAL", "CODSUCURSAL", sucursaldestino & "' AND CODPRODUCTO = " & codProducto & " ---", codigo_empresa)
+                codigo_promedio = funcion.Validar_Tabla("CODPRODUCTO", "PRODUCTOSUCURSAL", "CODSUCURSAL", sucursaldestino & "' AND CODPRODUCTO = " & codProducto & " AND CODSUCLOTE IS NULL ---", codigo_empresa)
 
                 'SI NO HAY EN PRODUCTOSUCURSAL
-                If codigo_promedio = 0 Then
+                If codigo_promedio = 0 AndAlso Not pendientes.Contains(sucursaldestino & "|" & codProducto) Then
 
                     sql = sql & " INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) VALUES (" & codProducto & ", " & sucursaldestino & "," & pCantidad & " , 0, @FECHATRANSFERENCIA, GETDATE())" & " " & vbNewLine
+                    pendientes.Add(sucursaldestino & "|" & codProducto)
                 Else
-                    sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + " & pCantidad & " WHERE CODSUCURSAL = " & sucursaldestino & " AND CODPRODUCTO = " & codProducto & " " & vbNewLine
+                    sql = sql & " UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + " & pCantidad & " WHERE CODSUCURSAL = " & sucursaldestino & " AND CODPRODUCTO = " & codProducto & " AND CODSUCLOTE IS NULL " & vbNewLine
 
                 End If
 
@@ -440,7 +443,7 @@ Partial Public Class TransferenciasProduccion
             ' stock.
             Return 0
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             'CERRAR CONEXION
             ser.Cerrar(sqlc)
         End Try
