@@ -64,7 +64,7 @@ Partial Public Class TransferenciasProduccion
                                     "CODPRODUCCION", codProduccion, codEmpresa)
                 '---Actualización del pollo Actual
                 For i = 0 To detalles.Rows.Count - 1
-                    If detalles.Rows(0)("CodProducto") = CODPOLLO Then
+                    If detalles.Rows(i)("CodProducto") = CODPOLLO Then
                         cantidad = detalles.Rows(i)("Cantidad")
                         ' Rounds to 5 places, then rewrites the current-culture text as a SQL
                         ' literal. This assumes a comma decimal separator, so "12,5" becomes
@@ -263,6 +263,9 @@ Partial Public Class TransferenciasProduccion
                 If codMoneda <> CodMonedaDestino Then
                     Cotizacion1Destino = funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", codProduccion, codEmpresa)
                     costoPromedio = costoPromedio * cotizacion1 / Cotizacion1Destino
+                    sCostoPromedio = Math.Round(costoPromedio, 5).ToString()
+                    sCostoPromedio = sCostoPromedio.Replace(".", "")
+                    sCostoPromedio = sCostoPromedio.Replace(",", ".")
                 End If
 
                 'si es la primera entrada inicial de pollitos
@@ -288,7 +291,7 @@ Partial Public Class TransferenciasProduccion
                 sql = ""
                 ' New lot: quantities are set rather than added, and transferred non-bird detail
                 ' lines get CANTIDADFECHA. Existing lot: quantities are added. No lot: only
-                ' COSTOACTUAL and COSTOPPALCIERRE grow.
+                ' COSTOACTUAL is set and COSTOPPALCIERRE grows.
                 If CodLote <> "NULL" Then
                     'para lotes nuevos
                     If cantidadActual = 0 Then
@@ -310,7 +313,7 @@ Partial Public Class TransferenciasProduccion
                               " UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE + " & sCostoActual & " WHERE CODPRODUCTO = " & CODPOLLITO & " AND CODSUCLOTE = @CODLOTE AND CODSUCURSAL = " & SucursalDestino
                     End If
                 Else
-                    sql = " UPDATE PRODUCCIONPOLLO SET COSTOACTUAL = COSTOACTUAL + " & sCostoActual & " WHERE CODPRODUCCION = " & codProduccion & vbCrLf & _
+                    sql = " UPDATE PRODUCCIONPOLLO SET COSTOACTUAL = " & sCostoActual & " WHERE CODPRODUCCION = " & codProduccion & vbCrLf & _
                           " UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE + " & sCostoActual & " WHERE CODPRODUCTO = " & CODPOLLITO & " AND CODSUCLOTE IS NULL AND CODSUCURSAL = " & SucursalDestino
                 End If
                 ' With a lot and a negative cantidadActual, sql is still empty. ExecuteNonQuery
