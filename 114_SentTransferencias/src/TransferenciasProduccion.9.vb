@@ -50,9 +50,12 @@ Partial Public Class TransferenciasProduccion
                 CantCompradaActual = funcion.Descripcion_Tabla("''), (CANTIDADCOMPRADA", "PRODUCCIONGALLINA", "CODPRODUCCION", CodProdGallina, codEmpresa)
                 CantMasAct = funcion.Descripcion_Tabla("''), (CANTIDADACTUAL", "PRODUCCIONGALLINA", "CODPRODUCCION", CodProdGallina, codEmpresa)
 
-                ' The batch totals use only the first row's quantity, while the loop below inserts
+                ' The batch totals use the sum of every row's quantity, and the loop below inserts
                 ' every row.
-                CantComprada2 = detalles.Rows(0).Item("Cantidad")
+                CantComprada2 = 0
+                For Each filaDet As DataRow In detalles.Rows
+                    CantComprada2 += filaDet.Item("Cantidad")
+                Next
                 ' This turns culture text into a SQL literal and assumes a comma decimal
                 ' separator, so 12,34567 becomes 12.34567.
                 Dim CantComprada2Str = System.Math.Round(CantComprada2, 5).ToString
@@ -157,9 +160,9 @@ Partial Public Class TransferenciasProduccion
                     End If
 
                 Else
-                    ' Without a lot, only the cost is added, and the batch quantities stay
+                    ' Without a lot, only the cost changes, and the batch quantities stay
                     ' unchanged.
-                    sql = " UPDATE PRODUCCIONGALLINA SET COSTOACTUAL = COSTOACTUAL + " & CostoPromActualNuevoStr & " WHERE CODPRODUCCION = " & CodProdGallina & vbNewLine &
+                    sql = " UPDATE PRODUCCIONGALLINA SET COSTOACTUAL = " & CostoPromActualNuevoStr & " WHERE CODPRODUCCION = " & CodProdGallina & vbNewLine &
                           " UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE + " & CostoPromActualNuevoStr & " WHERE CODPRODUCTO = " & CODPOLLO & " AND CODSUCLOTE IS NULL AND CODSUCURSAL = " & SucursalDestino
                 End If
                 ' @CodLote is bound even when the chosen SQL does not use it.
