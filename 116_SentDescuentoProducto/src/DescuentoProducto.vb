@@ -136,8 +136,11 @@ Public Class DescuentoProducto
         sql = "SELECT CODDESCUENTO FROM DESCUENTOPRODUCTO WHERE CODEMPRESA = " & CODEMPRESA & " ORDER BY CODDESCUENTO"
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
