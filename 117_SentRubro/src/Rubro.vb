@@ -143,9 +143,9 @@ Public Class Rubro
             ds = New DataSet
             da.Fill(ds)
         Catch ex As Exception
-            ' On failure the error is shown in a message box, and whatever ds holds is returned.
-            ' That may be empty or left over from an earlier call.
+            ' On failure the error is shown in a message box and then raised to the caller.
             MsgBox(ex.ToString)
+            Throw
         Finally
             ser.Cerrar(cnn)
         End Try
@@ -170,6 +170,7 @@ Public Class Rubro
             da.Fill(ds)
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Throw
         Finally
             ser.Cerrar(cnn)
         End Try
