@@ -198,9 +198,11 @@ Public Class rubro
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
 
-        da.Fill(ds)
-
-        cnn.Close()        'Cerrando la conexion
+        Try
+            da.Fill(ds)
+        Finally
+            cnn.Close()        'Cerrando la conexion
+        End Try
 
         Return ds 'Retornando la varible resultado de la consulta
     End Function
@@ -222,9 +224,11 @@ Public Class rubro
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
 
-        da.Fill(ds)
-
-        cnn.Close()        'Cerrando la conexion
+        Try
+            da.Fill(ds)
+        Finally
+            cnn.Close()        'Cerrando la conexion
+        End Try
 
         Return ds 'Retornando la varible resultado de la consulta
     End Function
