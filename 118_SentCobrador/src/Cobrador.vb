@@ -28,6 +28,7 @@ Public Class Cobrador
                             ByVal desCobrador As String,  ByVal Usuario As Long) As Integer
         cnn = New SqlConnection
         cnn = ser.Abrir
+        Try
         ' The codCobrador argument is always overwritten here, so callers cannot choose the code.
         ' A result of 0 is turned into 1 below.
         codCobrador = max.MaximoMas1("CODCOBRADOR", "COBRADOR", cnn)
@@ -45,7 +46,6 @@ Public Class Cobrador
         b = Date.Parse(Now, formato)
         strFecha = CStr(b)
 
-        Try
             sql = ""
             sql = "INSERT INTO COBRADOR(CODCOBRADOR, CODUSUARIO, CODEMPRESA, NUMCOBRADOR, DESCOBRADOR, FECGRA, USUARIO) " & _
                   "VALUES( '" & codCobrador & "', '" & codUsuario & "', @CODEMPRESA, @NUMCOBRADOR, @DESCOBRADOR,'" & strFecha & "', " & NUSUARIO & ")"
@@ -135,10 +135,13 @@ Public Class Cobrador
         cnn = ser.Abrir
         da = New SqlDataAdapter
 
-        da = New SqlDataAdapter("SELECT CODCOBRADOR FROM COBRADOR WHERE CODEMPRESA = " & cod_empresa & "" & "", cnn)
-        ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da = New SqlDataAdapter("SELECT CODCOBRADOR FROM COBRADOR WHERE CODEMPRESA = " & cod_empresa & "" & "", cnn)
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
@@ -154,10 +157,13 @@ Public Class Cobrador
               "FROM COBRADOR C WHERE C.CODCOBRADOR = " & codigo_de_busqueda & "" & "" & " AND C.CODEMPRESA = " & cod_empresa & ""
 
         da = New SqlDataAdapter
-        da = New SqlDataAdapter(sql, cnn)
-        ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da = New SqlDataAdapter(sql, cnn)
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
