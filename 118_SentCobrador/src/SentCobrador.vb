@@ -38,7 +38,7 @@ Public Class SentCobrador
             ' The new key is MAX(CODCOBRADOR) + 1 inside this transaction. If the highest key is
             ' 41, the new row gets 42; an empty table gives 1.
             sql = "DECLARE @CODIGO AS NUMERIC(18) " & _
-                    "SET @CODIGO = (SELECT ISNULL(MAX(CODCOBRADOR), 0) + 1 FROM COBRADOR) " & _
+                    "SET @CODIGO = (SELECT ISNULL(MAX(CODCOBRADOR), 0) + 1 FROM COBRADOR WITH (UPDLOCK, HOLDLOCK)) " & _
                     "INSERT INTO COBRADOR(CODCOBRADOR, NUMCOBRADOR, DESCOBRADOR, USUARIO,PORCENCOMI,NROPLANILLA,NROCUENTA,ESTADOCOBRADOR, CODUSUARIO, CODEMPRESA, FECGRA, ZONA, IMAGEN_FIRMA) " & _
                     "VALUES(@CODIGO, @NUMCOBRADOR, @DESCOBRADOR, @USUARIO, @PORCENCOMI,@NROPLANILLA,@NROCUENTA," & inactivo & "," & codUsuario & ", " & codEmpresa & ", GETDATE(), " & zona & ", @IMAGEN_FIRMA)"
             cmd.CommandText = sql
@@ -195,6 +195,7 @@ Public Class SentCobrador
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
