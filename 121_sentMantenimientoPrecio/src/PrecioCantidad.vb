@@ -123,13 +123,12 @@ Public Class PrecioCantidad
                 porcentajeNuevo = porcentajeNuevo.Replace(".", "")
                 porcentajeNuevo = porcentajeNuevo.Replace(",", ".")
 
-                nuevoPrecioVenta = CStr(Math.Round(CDec(PrecioVentaCaja) + ((CDec(PrecioVentaCaja) * CDec(porcentajeNuevo)) / 100), 5))
+                nuevoPrecioVenta = CStr(Math.Round(CDec(PrecioVentaCaja) + ((CDec(PrecioVentaCaja) * Decimal.Parse(porcentajeNuevo, NumberStyles.Float, CultureInfo.InvariantCulture)) / 100), 5))
                 nuevoPrecioVenta_ = nuevoPrecioVenta
                 nuevoPrecioVenta = nuevoPrecioVenta.Replace(".", "")
                 nuevoPrecioVenta = nuevoPrecioVenta.Replace(",", ".")
 
-                cantidad_ = dtNivel1.Rows(f).Item("CANTIDAD")
-                cantidad_ = cantidad_.Replace(".", "").Replace(",", ".")
+                cantidad_ = Cantidad
 
                 ' VerificaExistencia reads committed rows on its own connection, so none of the
                 ' statements queued in sql have run yet. A row whose price is 0 or NULL returns 0
@@ -184,13 +183,12 @@ Public Class PrecioCantidad
                         nuevoPrecioVenta = nuevoPrecioVenta.Replace(".", "")
                         nuevoPrecioVenta = nuevoPrecioVenta.Replace(",", ".")
 
-                        cantidad_ = dtNivel1.Rows(f).Item("CANTIDAD")
-                        cantidad_ = cantidad_.Replace(".", "").Replace(",", ".")
+                        cantidad_ = Cantidad
 
                         If nuevoPrecio > 0 Then  'Ya existe? => UPDATE
-                            sql = sql & "UPDATE PRECIO SET PRECIOVENTA = " & nuevoPrecioText & ", PRECIOVENTACAJA = " & nuevoPrecioVenta & ",  CANTIDAD = " & cantidad_ & ",  PORCENTAJE = " & porcentajeNuevo & "  WHERE CODEMPRESA = " & Codigo_Empresa & " AND CODSUCURSAL = 1 " & " AND CODPRODUCTO = " & CodProducto & " AND CODLISTA = " & dtNivel2.Rows(g).Item("CODLISTA") & "  AND CODMONEDA = " & CodMoneda & " " & vbCrLf
+                            sql = sql & "UPDATE PRECIOCANTIDAD SET PRECIOVENTA = " & nuevoPrecioText & ", PRECIOVENTACAJA = " & nuevoPrecioVenta & ",  CANTIDAD = " & cantidad_ & ",  PORCENTAJE = " & porcentajeNuevo & "  WHERE CODEMPRESA = " & Codigo_Empresa & " AND CODSUCURSAL = 1 " & " AND CODPRODUCTO = " & CodProducto & " AND CODLISTA = " & dtNivel2.Rows(g).Item("CODLISTA") & "  AND CODMONEDA = " & CodMoneda & " " & vbCrLf
                         Else   'No existe? => => INSERT
-                            sql = sql & "INSERT INTO PRECIO(CODPRODUCTO, CODSUCURSAL, CODLISTA, " & _
+                            sql = sql & "INSERT INTO PRECIOCANTIDAD(CODPRODUCTO, CODSUCURSAL, CODLISTA, " & _
                                 " CODMONEDA,CODEMPRESA, PRECIOVENTA, PRECIOVENTACAJA, CANTIDAD,PORCENTAJE, " & _
                                 " CODUSUARIO, FECGRA) " & vbCrLf & _
                                 " VALUES(" & CodProducto & ",1," & dtNivel2.Rows(g).Item("CODLISTA") & ", " & _
@@ -450,7 +448,7 @@ Public Class PrecioCantidad
                 porcentajeNuevo = porcentajeNuevo.Replace(",", ".")
 
 
-                nuevoPrecioVenta = CStr(Math.Round(CDec(PrecioVentaCaja) + ((CDec(PrecioVentaCaja) * CDec(porcentajeNuevo)) / 100), 5))
+                nuevoPrecioVenta = CStr(Math.Round(CDec(PrecioVentaCaja) + ((CDec(PrecioVentaCaja) * Decimal.Parse(porcentajeNuevo, NumberStyles.Float, CultureInfo.InvariantCulture)) / 100), 5))
                 nuevoPrecioVenta = nuevoPrecioVenta.Replace(".", "")
                 nuevoPrecioVenta = nuevoPrecioVenta.Replace(",", ".")
 
@@ -475,9 +473,9 @@ Public Class PrecioCantidad
                 'Guardar el precio que se acaba de modificar como lista base 
                 'para la preguntar de los precios de las dependientes a la que estan vinculadas.
                 Dim nuevoPrecioNivel2 As String = nuevoPrecioText_
-                ' Holds the invariant-form caja price of the first level. The second level reads
-                ' it back with CDec.
-                Dim nuevoPrecioVentaNivel2 As String = nuevoPrecioVenta
+                ' Holds the caja price of the first level as current-culture text. The second level
+                ' reads it back with CDec.
+                Dim nuevoPrecioVentaNivel2 As String = CStr(Decimal.Parse(nuevoPrecioVenta, NumberStyles.Float, CultureInfo.InvariantCulture))
 
                 If dtNivel2.Rows.Count > 0 Then
 
@@ -629,6 +627,8 @@ Public Class PrecioCantidad
                 dr.Close()
                 ser.Cerrar(sqlc)
             End Try
+        Catch
+            ser.Cerrar(sqlc)
         Finally
         End Try
     End Function
@@ -669,6 +669,8 @@ Public Class PrecioCantidad
                 dr.Close()
                 ser.Cerrar(sqlc)
             End Try
+        Catch
+            ser.Cerrar(sqlc)
         Finally
         End Try
     End Function
