@@ -138,6 +138,7 @@ Public Class sentMantenimientoProductos
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -169,6 +170,9 @@ Public Class sentMantenimientoProductos
                 ser.Cerrar(sqlc)
             End Try
         Finally
+            If sqlc.State <> ConnectionState.Closed Then
+                ser.Cerrar(sqlc)
+            End If
         End Try
     End Function
     Public Function ExisteDetallePrecio(ByVal Codigo_Producto As String, ByVal Codigo_Sucursal As Long, ByVal Codigo_Empresa As Long, ByVal CodLista As Long, ByVal Codigo_Moneda As Long, ByVal CodTipoListaBase As Long) As Boolean
@@ -199,7 +203,9 @@ Public Class sentMantenimientoProductos
                 ser.Cerrar(sqlc)
             End Try
         Finally
-
+            If sqlc.State <> ConnectionState.Closed Then
+                ser.Cerrar(sqlc)
+            End If
         End Try
     End Function
     Public Function CargarPrecio(ByVal codigo_de_busqueda As Long, ByVal canDecimales As Integer, ByVal empcodigo As Long) As DataTable
@@ -323,7 +329,9 @@ Public Class sentMantenimientoProductos
                 ser.Cerrar(sqlc)
             End Try
         Finally
-
+            If sqlc.State <> ConnectionState.Closed Then
+                ser.Cerrar(sqlc)
+            End If
         End Try
     End Function
 
@@ -425,7 +433,7 @@ Public Class sentMantenimientoProductos
             cmd.Parameters.Clear()
             ' The three flags after the text follow one pattern across this class: the first is
             ' set by Insertar, the second by the Modificar methods, and the third by the deletes.
-            Auditoria.InsertarTabla("ActualizaUltimoCostoProductos", "Producto: " & funcion.Descripcion_Tabla("CODIGOBARRA", "PRODUCTOS", "CODPRODUCTO", CodProducto, Codigo_Empresa), "Lista: " & funcion.Descripcion_Tabla("DESLISTA", "TIPOLISTA", "CODLISTA", CodLista, Codigo_Empresa) & " Porcentaje:" & porcentaje & " Modifica el Ultimo Costo del Maestro Productos", 0, 1, 0, Codigo_Usuario, Codigo_Empresa, cmd)
+            Auditoria.InsertarTabla("ActualizaUltimoCostoProductos", "Producto: " & funcion.Descripcion_Tabla("CODIGOBARRA", "PRODUCTOS", "CODPRODUCTO", CodProducto, Codigo_Empresa), "Lista: " & funcion.Descripcion_Tabla("DESLISTA", "TIPOLISTA", "CODLISTA", 1, Codigo_Empresa) & " Porcentaje:" & porcentaje & " Modifica el Ultimo Costo del Maestro Productos", 0, 1, 0, Codigo_Usuario, Codigo_Empresa, cmd)
             myTrans.Commit()
             Return True
         Catch ex As Exception
