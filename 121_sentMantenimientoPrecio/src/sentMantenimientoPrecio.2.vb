@@ -113,12 +113,12 @@ Public Class sentMantenimientoPrecio
                 porcentaje1 = porcentaje1.Replace(",", ".")
                 ' An existing dependent row is overwritten with ESTADO 0 and relinked to its base
                 ' list. A missing one is inserted with ESTADO 0.
-                If aux2 > 0 Then
+                If aux2 > 0 OrElse ExisteFilaPrecio(dtCodLista.Rows(i)("CODLISTA"), CodMoneda, Codigo_Sucursal, CodProducto, Codigo_Empresa) Then
                     sql += "UPDATE PRECIO SET PRECIOVENTA = " & PrecioVentaSQL & ",  ESTADO= 0, CODPRIORIDAD = " & CodPrioridad & ", CODTIPOCLIENTE = 1,  CODLISTABASE = " & CodLista & ", PORCENTAJE = " & porcentaje1 & ",  REDONDEO = " & dtCodLista.Rows(i)("REDONDEO") & " " & " WHERE CODEMPRESA = " & Codigo_Empresa & " AND CODSUCURSAL = " & Codigo_Sucursal & " AND CODPRODUCTO = " & CodProducto & " AND CODLISTA = " & dtCodLista.Rows(i)("CODLISTA") & " " & " AND CODMONEDA = " & CodMoneda & " " & vbCrLf
                 Else
 
                     sql += "INSERT INTO PRECIO(CODPRODUCTO, CODSUCURSAL, CODLISTA, CODTIPOCLIENTE,  CODMONEDA,CODEMPRESA, PRECIOVENTA,CODPRIORIDAD,CODLISTABASE,PORCENTAJE,REDONDEO,  CODUSUARIO, FECGRA,ESTADO) " _
-                    & vbCrLf & " VALUES(" & CodProducto & ", " & Codigo_Sucursal & " ," & dtCodLista.Rows(i)("CODLISTA") & ", 1, " & dtCodLista.Rows(i)("CODMONEDA") & ", " & " " & Codigo_Empresa & ", " & PrecioVentaSQL & ",  " & CodPrioridad & ", " & CodLista & ", " & porcentaje1 & ", " & " " & dtCodLista.Rows(i)("REDONDEO") & ", " & Codigo_Usuario & ", GETDATE(), 0 )" _
+                    & vbCrLf & " VALUES(" & CodProducto & ", " & Codigo_Sucursal & " ," & dtCodLista.Rows(i)("CODLISTA") & ", 1, " & CodMoneda & ", " & " " & Codigo_Empresa & ", " & PrecioVentaSQL & ",  " & CodPrioridad & ", " & CodLista & ", " & porcentaje1 & ", " & " " & dtCodLista.Rows(i)("REDONDEO") & ", " & Codigo_Usuario & ", GETDATE(), 0 )" _
                      & vbCrLf
                 End If
                 ' Second level of the cascade: lists based on the first-level list just handled.
@@ -441,6 +441,7 @@ Public Class sentMantenimientoPrecio
                 ser.Cerrar(sqlc)
             End Try
         Finally
+            If sqlc.State <> ConnectionState.Closed Then ser.Cerrar(sqlc)
         End Try
     End Function
 
@@ -584,6 +585,29 @@ Public Class sentMantenimientoPrecio
             ser.Cerrar(sqlc2)
         End Try
         Return 0
+    End Function
+
+    Private Function ExisteFilaPrecio(ByVal codlista As Long, ByVal codmoneda As Long, ByVal codsucursal As Long, ByVal codproducto As Long, ByVal codempresa As Long) As Boolean
+        Dim dt2 As New DataTable
+        sql2 = "SELECT COUNT(*) AS CANTIDAD FROM PRECIO WHERE CODEMPRESA = @CODEMPRESA AND CODMONEDA = @CODMONEDA AND CODLISTA = @CODLISTA " & _
+                " AND CODPRODUCTO = @CODPRODUCTO AND CODSUCURSAL = @CODSUCURSAL "
+        Try
+            ser.Abrir(sqlc2)
+            cmd2.Connection = sqlc2
+            cmd2.CommandText = sql2
+            cmd2.Parameters.Clear()
+            cmd2.Parameters.AddWithValue("@CODEMPRESA", codempresa)
+            cmd2.Parameters.AddWithValue("@CODMONEDA", codmoneda)
+            cmd2.Parameters.AddWithValue("@CODLISTA", codlista)
+            cmd2.Parameters.AddWithValue("@CODPRODUCTO", codproducto)
+            cmd2.Parameters.AddWithValue("@CODSUCURSAL", codsucursal)
+            da = New SqlClient.SqlDataAdapter(cmd2)
+            da.Fill(dt2)
+            cmd2.Parameters.Clear()
+            Return CInt(dt2.Rows(0)("CANTIDAD")) > 0
+        Finally
+            ser.Cerrar(sqlc2)
+        End Try
     End Function
 
     'se agrega el campo CODTIPOCLIENTE
@@ -738,7 +762,7 @@ Public Class sentMantenimientoPrecio
                 redondeo1 = redondeo1.Replace(".", "")
                 redondeo1 = redondeo1.Replace(",", ".")
                 If aux2 > 0 Then
-                    sql += "UPDATE PRECIO SET PRECIOVENTA = " & PrecioVentaSQL & ",  ESTADO= 0, CODPRIORIDAD = " & CodPrioridad & ", CODTIPOCLIENTE = " & CODTIPOCLIENTE & ",  CODLISTABASE = " & CodLista & ", PORCENTAJE = " & porcentaje1 & ",  REDONDEO = " & redondeo1 & "  WHERE CODEMPRESA = " & Codigo_Empresa & " AND CODSUCURSAL =  " & Codigo_Sucursal & " AND CODPRODUCTO = " & CodProducto & " AND CODLISTA = " & dtCodLista.Rows(i)("CODLISTA") & " " & " AND CODMONEDA = " & CodMoneda & " " & vbCrLf
+                    sql += "UPDATE PRECIO SET PRECIOVENTA = " & PrecioVentaSQL & ",  ESTADO= 0, CODPRIORIDAD = " & CodPrioridad & ", CODTIPOCLIENTE = " & CODTIPOCLIENTE & ",  CODLISTABASE = " & CodLista & ", PORCENTAJE = " & porcentaje1 & ",  REDONDEO = " & redondeo1 & "  WHERE CODEMPRESA = " & Codigo_Empresa & " AND CODSUCURSAL =  " & Codigo_Sucursal & " AND CODPRODUCTO = " & CodProducto & " AND CODLISTA = " & dtCodLista.Rows(i)("CODLISTA") & " " & " AND CODMONEDA = " & CodMoneda & " AND CODTIPOCLIENTE = " & CODTIPOCLIENTE & " " & vbCrLf
                 Else
                     sql += "INSERT INTO PRECIO(CODPRODUCTO, CODSUCURSAL, CODLISTA, CODTIPOCLIENTE,  CODMONEDA,CODEMPRESA, PRECIOVENTA,CODPRIORIDAD,CODLISTABASE,PORCENTAJE,REDONDEO,  CODUSUARIO, FECGRA,ESTADO) " _
                     & vbCrLf & " VALUES(" & CodProducto & "," & Codigo_Sucursal & "," & dtCodLista.Rows(i)("CODLISTA") & ", " & CODTIPOCLIENTE & " , " & dtCodLista.Rows(i)("CODMONEDA") & ", " & " " & Codigo_Empresa & ", " & PrecioVentaSQL & ",  " & CodPrioridad & ", " & CodLista & ", " & porcentaje1 & ", " & " " & redondeo1 & ", " & Codigo_Usuario & ", GETDATE(), 0 )" _
