@@ -525,10 +525,10 @@ Public Class sentMantenimientoPrecio
             Catch
             Finally
                 dr.Close()
-                ser.Cerrar(sqlc)
             End Try
         Finally
             cmd.Parameters.Clear()
+            ser.Cerrar(sqlc)
         End Try
 
     End Function
@@ -933,7 +933,7 @@ Public Class sentMantenimientoPrecio
 "ESTADO= 0, CODPRIORIDAD = " & CodPrioridad & ", CODTIPOCLIENTE = " & CODTIPOCLIENTE & ",  " &
 "CODLISTABASE = " & CodLista & ", PORCENTAJE = " & nvoporcentaje & ",  " &
 "REDONDEO = " & _redondeo & "  WHERE CODEMPRESA = " & Codigo_Empresa & " AND CODSUCURSAL =  " & Codigo_Sucursal & " AND CODPRODUCTO = " & CodProducto & " AND CODLISTA = " & dtLista.Rows(i).Item("CODLISTA") & " " &
-" AND CODMONEDA = " & CodMoneda & " " & vbCrLf
+" AND CODMONEDA = " & CodMoneda & " AND CODTIPOCLIENTE = " & CODTIPOCLIENTE & " " & vbCrLf
                 Else
                     sql = sql & "INSERT INTO PRECIO" &
 "(CODPRODUCTO, CODSUCURSAL, CODLISTA, CODTIPOCLIENTE,  " &
@@ -971,7 +971,7 @@ Public Class sentMantenimientoPrecio
 "CODLISTABASE = " & dtLista.Rows(i).Item("CODLISTA") & ", PORCENTAJE = " & nvoporcentaje & ", " &
 " REDONDEO = " & _redondeo & " " &
 " WHERE CODEMPRESA = " & Codigo_Empresa & " AND CODSUCURSAL =  " & Codigo_Sucursal & " AND CODPRODUCTO = " & CodProducto & " AND CODLISTA = " & dtBase.Rows(y).Item("CODLISTA") & " " &
-" AND CODMONEDA = " & CodMoneda & " " & vbCrLf
+" AND CODMONEDA = " & CodMoneda & " AND CODTIPOCLIENTE = " & CODTIPOCLIENTE & " " & vbCrLf
                         Else
                             sql = sql & "INSERT INTO PRECIO" &
 "(CODPRODUCTO, CODSUCURSAL, CODLISTA, CODTIPOCLIENTE,  " &
