@@ -152,7 +152,7 @@ Public Class sentMantenimientoProductos
             da.Fill(dtCodigo)
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -181,7 +181,7 @@ Public Class sentMantenimientoProductos
 
             da.Fill(dtDescripcion)
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -219,10 +219,9 @@ Public Class sentMantenimientoProductos
                 ' The reader is closed before the connection, because sqlc cannot be reused while
                 ' a reader is open on it.
                 dr.Close()
-                ser.Cerrar(sqlc)
             End Try
         Finally
-
+            ser.Cerrar(sqlc)
         End Try
 
 
@@ -260,10 +259,9 @@ Public Class sentMantenimientoProductos
 
             Finally
                 dr.Close()
-                ser.Cerrar(sqlc)
             End Try
         Finally
-
+            ser.Cerrar(sqlc)
         End Try
 
 
@@ -399,10 +397,9 @@ Public Class sentMantenimientoProductos
 
             Finally
                 dr.Close()
-                ser.Cerrar(sqlc)
             End Try
         Finally
-
+            ser.Cerrar(sqlc)
         End Try
 
 
@@ -534,7 +531,7 @@ Public Class sentMantenimientoProductos
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
             Auditoria.InsertarTabla("ActualizaUltimoCostoProductos", "Producto: " & funcion.Descripcion_Tabla("CODIGOBARRA", "PRODUCTOS", "CODPRODUCTO", CodProducto, Codigo_Empresa), _
-                                    "Lista: " & funcion.Descripcion_Tabla("DESLISTA", "TIPOLISTA", "CODLISTA", CodLista, Codigo_Empresa) & " Porcentaje:" & porcentaje & " Modifica el Ultimo Costo del Maestro Productos", 0, 1, 0, Codigo_Usuario, Codigo_Empresa, cmd)
+                                    "Lista: " & funcion.Descripcion_Tabla("DESLISTA", "TIPOLISTA", "CODLISTA", 1, Codigo_Empresa) & " Porcentaje:" & porcentaje & " Modifica el Ultimo Costo del Maestro Productos", 0, 1, 0, Codigo_Usuario, Codigo_Empresa, cmd)
 
             myTrans.Commit()
             Return True
