@@ -65,6 +65,7 @@ Public Class VerificaCuentasContables
             da = New SqlDataAdapter(sql, cnn)
             da.Fill(dt)
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(cnn)
         End Try
@@ -245,9 +246,9 @@ Public Class VerificaCuentasContables
         sql = " SELECT DISTINCT RTRIM(P.CODIGOBARRA) AS NUMERO, RTRIM(P.DESPRODUCTO) AS DESCRIPCION " & _
               " FROM AJUSTEDETALLE AJD " & _
               " INNER JOIN AJUSTE AJ ON AJD.CODAJUSTE = AJ.CODAJUSTE " & _
-              " INNER JOIN SUCURSAL S ON OP.CODSUCURSAL = S.CODSUCURSAL " & _
-              " INNER JOIN PRODUCTOS P ON AJD.CODAJUSTE = P.CODPRODUCTO " & _
-              " WHERE  OP.CODEMPRESA =  " & codEmpresa & " " & _
+              " INNER JOIN SUCURSAL S ON AJ.CODSUCURSAL = S.CODSUCURSAL " & _
+              " INNER JOIN PRODUCTOS P ON AJD.CODPRODUCTO = P.CODPRODUCTO " & _
+              " WHERE  AJ.CODEMPRESA =  " & codEmpresa & " " & _
               " AND P.CUENTAMERCADERIA IS NULL " & condiciones
 
         Try
@@ -1172,10 +1173,10 @@ Public Class VerificaCuentasContables
         sql = " SELECT DISTINCT RTRIM(E.NUMEMPLEADO) AS NUMERO, RTRIM(E.APELLIDO) AS DESCRIPCION " & _
               " FROM EMPLEADO E " & _
               " INNER JOIN PROCESOCIERRE PC ON PC.CODEMPLEADO = E.CODEMPLEADO " & _
-              " WHERE E.CUENTASUELDO IS NULL OR E.CUENTASUELDO IS NULL " & condiciones & " " & _
-              " CUENTAEXTRAS IS NULL OR CUENTAPREAVISO IS NULL OR CUENTAINDEMNIZACION IS NULL " & _
-              " CUENTAAGUINALDO IS NULL OR CUENTAVACACION IS NULL OR CUENTAAPORTE IS NULL " & _
-              " CUENTACOMISION IS NULL CUENTAADELANTO IS NULL " & _
+              " WHERE (E.CUENTASUELDO IS NULL OR E.CUENTASUELDO IS NULL OR " & _
+              " CUENTAEXTRAS IS NULL OR CUENTAPREAVISO IS NULL OR CUENTAINDEMNIZACION IS NULL OR " & _
+              " CUENTAAGUINALDO IS NULL OR CUENTAVACACION IS NULL OR CUENTAAPORTE IS NULL OR " & _
+              " CUENTACOMISION IS NULL OR CUENTAADELANTO IS NULL) " & condiciones & " " & _
               " AND PC.CODEMPRESA =  " & codEmpresa & " "
 
         Try
