@@ -111,7 +111,7 @@ Public Class SentResponsableIxmelix
 
 		Try
 			sql = ""
-			sql = "DELETE FROM ResponsableIxmelix WHERE NUMRESPONSABLE = @codigo "
+			sql = "DELETE FROM ResponsableIxmelix WHERE NUMRESPONSABLE = @codigo AND CODEMPRESA = " & codEmpresa & " "
 			cmd.CommandText = sql
 			cmd.Parameters.Clear()
 			cmd.Parameters.AddWithValue("@codigo", If(codigo, ""))
@@ -173,7 +173,7 @@ Public Class SentResponsableIxmelix
 			da = New SqlDataAdapter(cmd)
 			da.Fill(dtDescripcion)
 		Catch ex As Exception
-
+			Throw
 		Finally
 			ser.Cerrar(sqlc)
 		End Try
