@@ -162,6 +162,8 @@ Public Class RecepcionMercaderia
                 '****************************************nueva entrega
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                myTrans.Rollback()
+                ser.Cerrar(cnn)
                 insertarRemisionCompra = 0
                 Exit Function
             End Try
@@ -184,6 +186,7 @@ Public Class RecepcionMercaderia
                                           detalles.Rows.Count, 1, 0, 0, codUsuario, codEmpresa, cmd)
 
             myTrans.Commit()
+            ser.Cerrar(cnn)
             insertarRemisionCompra = CodRecepcion
         End If
 
@@ -210,6 +213,9 @@ Public Class RecepcionMercaderia
                 cmd.ExecuteNonQuery()
             Next
 
+            Dim numRemision = sentFuncion.Validar_Tabla("NUMREMISION", "REMISIONCOMPRAS", "CODREMISIONCOMPRA", CodRemision, codEmpresa, "")
+            Dim fecRecepcion = sentFuncion.Validar_Tabla("FECHARECEPCION", "REMISIONCOMPRAS", "CODREMISIONCOMPRA", CodRemision, codEmpresa, "")
+
             sql = ""
             sql = " DELETE FROM REMISIONCOMPRASDETALLE " &
                   " WHERE CODREMISIONCOMPRA = " & CodRemision & " "
@@ -226,8 +232,8 @@ Public Class RecepcionMercaderia
                                          sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL",
                                          "CODSUCURSAL", codSucursal, codEmpresa),
                                          "REM",
-                                         sentFuncion.Validar_Tabla("NUMREMISION", "REMISIONCOMPRAS", "CODREMISIONCOMPRA", CodRemision, codEmpresa, ""),
-                                         "", "", "", sentFuncion.Validar_Tabla("FECHARECEPCION", "REMISIONCOMPRAS", "CODREMISIONCOMPRA", CodRemision, codEmpresa, ""),
+                                         numRemision,
+                                         "", "", "", fecRecepcion,
                                          Now.ToShortDateString, "", "",
                                          detalles.Rows.Count, 0, 0, 1, CodUsuario, codEmpresa, cmd)
 
@@ -268,6 +274,7 @@ Public Class RecepcionMercaderia
             cmd.ExecuteNonQuery()
 
         Catch
+            Return False
         Finally
             ser.Cerrar(cnn)
         End Try
@@ -300,34 +307,35 @@ Public Class RecepcionMercaderia
                 cod_entregas = max.MaximoMas1("CODENTREGA", "VENTASENTREGA", cnn)
                 For j = 0 To detalles.Rows.Count - 1
                     Dim cantidad_a_entregar_actualizar As String
-                    cantidad_a_entregar_actualizar = CStr(detalles.Rows(i)("cantidad"))
+                    cantidad_a_entregar_actualizar = CStr(detalles.Rows(j)("cantidad"))
                     cantidad_a_entregar_actualizar = cantidad_a_entregar_actualizar.Replace(Chr(46), "")
                     cantidad_a_entregar_actualizar = cantidad_a_entregar_actualizar.Replace(",", ".")
                     sql = ""
                     sql = "INSERT INTO VENTASENTREGAS (CODPRODUCTO, CODENTREGA, CANTIDAD) " & "VALUES (@CODPRODUCTO, " & cod_entregas & ", " & "" & "@CANTIDAD) "
                     cmd.CommandText = sql
                     cmd.Parameters.Clear()
-                    cmd.Parameters.AddWithValue("@CODPRODUCTO", detalles.Rows(i)("Codproducto"))
+                    cmd.Parameters.AddWithValue("@CODPRODUCTO", detalles.Rows(j)("Codproducto"))
                     cmd.Parameters.AddWithValue("@CANTIDAD", Decimal.Parse(cantidad_a_entregar_actualizar, CultureInfo.InvariantCulture))
                     cmd.ExecuteNonQuery()
                 Next
             Else
                 For k = 0 To detalles.Rows.Count - 1
                     Dim cantidad_entrega_modificar As String
-                    cantidad_entrega_modificar = CStr(detalles.Rows(i)("CantidadEntregada"))
+                    cantidad_entrega_modificar = CStr(detalles.Rows(k)("CantidadEntregada"))
                     cantidad_entrega_modificar = cantidad_entrega_modificar.Replace(Chr(46), "")
                     cantidad_entrega_modificar = cantidad_entrega_modificar.Replace(",", ".")
 
                     sql = ""
-                    sql = "UPDATE VENTASENTREGA SET CANTIDAD = @CANTIDAD WHERE CODVENTA = " & cod_venta & " AND CODPRODUCTO = @CODPRODUCTO"
+                    sql = "UPDATE VENTASENTREGA SET CANTIDAD = @CANTIDAD WHERE CODENTREGA = " & cod_entregas & " AND CODPRODUCTO = @CODPRODUCTO"
                     cmd.CommandText = sql
                     cmd.Parameters.Clear()
                     cmd.Parameters.AddWithValue("@CANTIDAD", Decimal.Parse(cantidad_entrega_modificar, CultureInfo.InvariantCulture))
-                    cmd.Parameters.AddWithValue("@CODPRODUCTO", detalles.Rows(i)("Codproducto"))
+                    cmd.Parameters.AddWithValue("@CODPRODUCTO", detalles.Rows(k)("Codproducto"))
                     cmd.ExecuteNonQuery()
                 Next
             End If
             myTrans.Commit()
+            ser.Cerrar(cnn)
             Modificar = True
             Exit For
         Next
@@ -453,7 +461,7 @@ Public Class RecepcionMercaderia
         End If
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             Return dr
         Catch ex As Exception
@@ -485,7 +493,7 @@ Public Class RecepcionMercaderia
                       "WHERE C.CODCOMPRA=" & codigo_venta & " order by CD.LINEANUMERO "
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             Return dr
         Catch ex As Exception
@@ -533,7 +541,7 @@ Public Class RecepcionMercaderia
         End If
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             Return dr
         Catch ex As Exception
@@ -571,7 +579,7 @@ Public Class RecepcionMercaderia
         " WHERE C.CODCOMPRA =" & codigo_compra & " AND " & " R.CODREMISIONCOMPRA =" & codigo & " AND ISNULL(C.COMPRASREMISION,0) <> 0 ORDER BY LINEANUMERO "
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             Return dr
         Catch ex As Exception
@@ -601,6 +609,7 @@ Public Class RecepcionMercaderia
         "WHERE  RE.CODREMISION =" & codigo & " AND  RE.CODSUCURSAL = " & cod_sucursal & " AND cast(fechaentrega as date) = @FECHA GROUP BY RE.CODPRESUPUESTO,RED.CODPRODUCTO,P.CODIGOBARRA  ORDER BY LINEANUMERO"
         Try
 
+            cmd = New SqlCommand
             cmd.CommandText = sql
             cmd.Connection = cnn
             da = New SqlClient.SqlDataAdapter(sql, cnn)
@@ -637,6 +646,7 @@ Public Class RecepcionMercaderia
         "WHERE  RE.CODREMISION =" & codigo & " AND  RE.CODSUCURSAL = " & cod_sucursal & " AND cast(fechaentrega as date) = @FECHA GROUP BY RE.CODPRESUPUESTO,RED.CODPRODUCTO,P.CODIGOBARRA  ORDER BY LINEANUMERO"
         Try
 
+            cmd = New SqlCommand
             cmd.CommandText = sql
             cmd.Connection = sqlc
             cmd.Parameters.Clear()
@@ -675,6 +685,7 @@ Public Class RecepcionMercaderia
         "WHERE  RE.CODREMISION =" & codigo & " AND  RE.CODSUCURSAL = " & cod_sucursal & " AND cast(fechaentrega as date) = @FECHA GROUP BY RE.CODPRESUPUESTO,RED.CODPRODUCTO,P.CODIGOBARRA  ORDER BY LINEANUMERO"
         Try
 
+            cmd = New SqlCommand
             cmd.CommandText = sql
             cmd.Connection = cnn
             da = New SqlClient.SqlDataAdapter(sql, cnn)
@@ -699,9 +710,9 @@ Public Class RecepcionMercaderia
         sql = "SELECT CD.CODCOMPRA as CODCOMPRA, CD.CODPRODUCTO as CODPRODUCTO, str(CD.CANTIDADCOMPRA,15,2) as CANTIDADCOMPRA, " & vbCrLf & _
             "RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, ISNULL(RTRIM(P.DESPRODUCTO),'') AS DESPRODUCTO,CD.LINEANUMERO, " & vbCrLf & _
             "P.CODMONEDA AS CODMONEDA, P.CODIVA AS CODIVA,  C.ESTADO AS ESTADO, " & vbCrLf & _
-        "ISNULL((SELECT STR (SUM(EM.CANTIDAD),15,2) AS CANTI  FROM REMISIONCOMPRAS R INNER JOIN REMISIONCOMPRASDETALLE RD WHERE R.CODCOMPRA = RD.CODCOMPRA AND RD.CODPRODUCTO = CD.CODPRODUCTO), 0) as CANTIDADRECEPCION," & vbCrLf & _
-        "INSULL((SELECT MAX(R.CODREMISION) AS COD FROM REMISIONCOMPRAS INNER JOIN REMISIONCOMPRASDETALLE RD WHERE R.CODCOMPRA = RD.CODCOMPRA AND RD.CODPRODUCTO = CD.CODPRODUCTO), 0) as CODREMISION," & vbCrLf & _
-        "ISNULL((SELECT ISNULL(MAX(R.FECHARECEPCION),'') AS FEC  FROM REMISIONCOMPRAS R INNER JOIN REMISIONCOMPRASDETALLE RD WHERE R.CODCOMPRA = CD.CODCOMPRA and RD.CODPRODUCTO = CD.CODPRODUCTO),'') as FECHARECEPCION" & vbCrLf & _
+        "ISNULL((SELECT STR (SUM(RD.CANTIDAD),15,2) AS CANTI  FROM REMISIONCOMPRAS R INNER JOIN REMISIONCOMPRASDETALLE RD ON R.CODREMISIONCOMPRA = RD.CODREMISIONCOMPRA WHERE R.CODCOMPRA = CD.CODCOMPRA AND RD.CODPRODUCTO = CD.CODPRODUCTO), 0) as CANTIDADRECEPCION," & vbCrLf & _
+        "ISNULL((SELECT MAX(R.CODREMISIONCOMPRA) AS COD FROM REMISIONCOMPRAS R INNER JOIN REMISIONCOMPRASDETALLE RD ON R.CODREMISIONCOMPRA = RD.CODREMISIONCOMPRA WHERE R.CODCOMPRA = CD.CODCOMPRA AND RD.CODPRODUCTO = CD.CODPRODUCTO), 0) as CODREMISION," & vbCrLf & _
+        "ISNULL((SELECT ISNULL(MAX(R.FECHARECEPCION),'') AS FEC  FROM REMISIONCOMPRAS R INNER JOIN REMISIONCOMPRASDETALLE RD ON R.CODREMISIONCOMPRA = RD.CODREMISIONCOMPRA WHERE R.CODCOMPRA = CD.CODCOMPRA and RD.CODPRODUCTO = CD.CODPRODUCTO),'') as FECHARECEPCION" & vbCrLf & _
             "FROM COMPRAS C" & vbCrLf & _
             "INNER JOIN COMPRASDETALLE CD ON C.CODCOMPRA=CD.CODCOMPRA" & vbCrLf & _
             "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO=CD.CODPRODUCTO" & vbCrLf & _
@@ -709,6 +720,7 @@ Public Class RecepcionMercaderia
 
         Try
 
+            cmd = New SqlCommand
             cmd.CommandText = sql
             cmd.Connection = sqlc
             da = New SqlClient.SqlDataAdapter(cmd)
@@ -745,7 +757,7 @@ Public Class RecepcionMercaderia
             "WHERE C.CODCOMPRA = " & codigo_Compra & " AND ISNULL(C.COMPRASREMISION,0) <> 0 ORDER BY CD.LINEANUMERO"
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             Return dr
         Catch ex As Exception
@@ -771,7 +783,7 @@ Public Class RecepcionMercaderia
 
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             Return dr
         Catch ex As Exception
@@ -901,7 +913,7 @@ Public Class RecepcionMercaderia
         "WHERE CD.CODPRODUCTO = " & codigo_de_producto & " AND CD.CODCOMPRA = " & codigo_Compra & " "
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             Return dr
         Catch
@@ -928,6 +940,7 @@ Public Class RecepcionMercaderia
             Return pendiente
         Catch
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
     Public Function Entrega_Suc(codigo_de_producto As Long, codigo_venta As Long) As String
@@ -948,6 +961,7 @@ Public Class RecepcionMercaderia
             Return CADENA
         Catch
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
 
@@ -969,6 +983,7 @@ Public Class RecepcionMercaderia
             Return total_pager
         Catch
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
 
@@ -988,7 +1003,7 @@ Public Class RecepcionMercaderia
         sql += condicion
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
         End Try
@@ -1018,7 +1033,7 @@ Public Class RecepcionMercaderia
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(cnn)
         End Try
     End Function
@@ -1071,6 +1086,7 @@ Public Class RecepcionMercaderia
             Return total_pager
         Catch
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
     Public Function BuscaChofer(cod_vehiculo As Long, CODEMPRESA As Long) As DataSet
@@ -1112,6 +1128,7 @@ Public Class RecepcionMercaderia
 
         Catch
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
 
@@ -1132,6 +1149,7 @@ Public Class RecepcionMercaderia
             Return ordeT
         Catch
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
 
