@@ -58,7 +58,7 @@ Public Class Presupuesto
             ' becomes 44. If no DETPC row matches, @NUMORDEN stays NULL, the loop ends on its
             ' first pass and NUMPRESUPUESTO is stored as NULL.
             sql = "DECLARE @EXISTE INTEGER, @CONDICION INTEGER, @NUMEROCOMPROBANTE INTEGER, @NUMORDEN INTEGER, " +
-                  "@CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODPRESUPUESTO), 0) + 1 FROM PRESUPUESTOVENTAS) " +
+                  "@CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODPRESUPUESTO), 0) + 1 FROM PRESUPUESTOVENTAS WITH (UPDLOCK, HOLDLOCK)) " +
                   "SET @CONDICION = 10 SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codEmpresa & " AND D.CODSUCURSAL = " & codSucursal & " " +
                   "AND D.IP = @IP AND D.CODCOMPROBANTE = " & codComprobante & ") WHILE @CONDICION = 10 " +
                   vbTab + "BEGIN " +
@@ -110,7 +110,7 @@ Public Class Presupuesto
             If dr.HasRows Then
                 dr.Read()
                 codigoretorno = dr.Item("CODIGO")
-                numero = dr.Item("NUMERO")
+                numero = dr.Item("NUMERO").ToString()
                 dr.Close()
 
             End If
@@ -429,7 +429,7 @@ Public Class Presupuesto
             da = New SqlDataAdapter(cmd)
             da.Fill(dtPrioridad)
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
