@@ -96,6 +96,10 @@ Imports System.ComponentModel
         End Get
         Set(ByVal Value As Color)
             _backcolor = Value
+            If Not blueBorder Then
+                label.BackColor = Value
+                picture.BackColor = Value
+            End If
             Invalidate()
         End Set
     End Property
@@ -163,6 +167,9 @@ Imports System.ComponentModel
         End Get
         Set(ByVal Value As Image)
             _image = Value
+            _imageSmooth = Nothing
+            _imageRaised = Nothing
+            _imageDown = Nothing
             ' The smooth image has to be in the picture box before LayOutControls, which sizes
             ' from picture.Image.
             SetImageSmooth()
@@ -296,9 +303,13 @@ Imports System.ComponentModel
         If blueBorder Then
             ' DrawRectangle covers width plus one pixels, so Width - 1 keeps the right and bottom
             ' edges inside the control.
-            e.Graphics.DrawRectangle(New Pen(_bordercolorFocus), 0, 0, Width - 1, Height - 1)
+            Using borderPen As New Pen(_bordercolorFocus)
+                e.Graphics.DrawRectangle(borderPen, 0, 0, Width - 1, Height - 1)
+            End Using
         Else
-            e.Graphics.DrawRectangle(New Pen(_bordercolor), 0, 0, Width - 1, Height - 1)
+            Using borderPen As New Pen(_bordercolor)
+                e.Graphics.DrawRectangle(borderPen, 0, 0, Width - 1, Height - 1)
+            End Using
         End If
 
     End Sub
@@ -458,7 +469,7 @@ Imports System.ComponentModel
         mnemIndex = _text.IndexOf("&")
         If mnemIndex > -1 And mnemIndex < _text.Length - 1 Then
             Dim mnemChar As Char = _text.Chars(mnemIndex + 1)
-            If Char.ToLower(mnemChar) = Char.ToLower(charCode) Then
+            If Char.ToLower(mnemChar) = Char.ToLower(charCode) AndAlso Me.Enabled AndAlso Me.Visible Then
                 Me.PerformClick()
                 Return True
             End If
