@@ -167,13 +167,16 @@ Public Class frmColor
         sql = "SELECT RTRIM(NUMCOLOR) AS NUMCOLOR FROM Color " & _
               "WHERE CodEmpresa = @CodEmpresa"
 
-        da = New SqlDataAdapter(sql, cnn)
-        da.SelectCommand.Parameters.AddWithValue("@CodEmpresa", Codigo_De_Empresa)
-        ds = New DataSet
-        ' The result is ds.Tables(0), with one row per colour.
-        da.Fill(ds)
-        ser.Cerrar(cnn)
-        Return ds
+        Try
+            da = New SqlDataAdapter(sql, cnn)
+            da.SelectCommand.Parameters.AddWithValue("@CodEmpresa", Codigo_De_Empresa)
+            ds = New DataSet
+            ' The result is ds.Tables(0), with one row per colour.
+            da.Fill(ds)
+            Return ds
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
     End Function
 
@@ -193,13 +196,16 @@ Public Class frmColor
               "WHERE NUMCOLOR = @NumColor " & _
               "AND CodEmpresa = @CodEmpresa  "
 
-        da = New SqlDataAdapter(sql, cnn)
-        da.SelectCommand.Parameters.AddWithValue("@NumColor", If(Codigo_De_Color, ""))
-        da.SelectCommand.Parameters.AddWithValue("@CodEmpresa", Codigo_De_Empresa)
-        ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
-        Return ds
+        Try
+            da = New SqlDataAdapter(sql, cnn)
+            da.SelectCommand.Parameters.AddWithValue("@NumColor", If(Codigo_De_Color, ""))
+            da.SelectCommand.Parameters.AddWithValue("@CodEmpresa", Codigo_De_Empresa)
+            ds = New DataSet
+            da.Fill(ds)
+            Return ds
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
     End Function
 
