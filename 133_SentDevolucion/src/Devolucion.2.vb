@@ -503,6 +503,8 @@ Public Class Devolucion
         Catch ex As Exception
             MsgBox("Error" & vbCrLf & ex.Message)
         Finally
+            If dr IsNot Nothing Then dr.Close()
+            ser.Cerrar(sqlc)
         End Try
         Return 0
     End Function
@@ -525,6 +527,7 @@ Public Class Devolucion
                     ' importes is converted from text using the current culture.
                     Dim importe As Decimal = importes
                     Dim dr_cobranza As SqlDataReader = Me.ZalroRex.Debitos_AnularDevolucion(codVenta, codempresa, codCobranza)
+                    Try
                     cmd.Parameters.Clear()
                     ' Added once before the loop and not cleared inside it, so every
                     ' partial-instalment update can use @MOTIVOANULACION.
@@ -552,6 +555,9 @@ Public Class Devolucion
                         cmd.CommandText = sql
                         cmd.ExecuteNonQuery()
                     Loop
+                    Finally
+                        dr_cobranza.Close()
+                    End Try
                     cmd.Parameters.Clear()
                 End If
                 sql = ""
@@ -616,6 +622,7 @@ Public Class Devolucion
 
     Public Function DsRecorrerDescripcionA(ByVal codigo_de_busqueda As Long) As DataTable
         dtDescripcion.Rows.Clear()
+        dtDescripcion.Columns.Clear()
         ser.Abrir(sqlc)
         Try
             sql = ""
