@@ -379,6 +379,8 @@ Public Class Devolucion
 
         Catch ex As Exception
 
+            MsgBox(ex.ToString)
+
 
         Finally
 
@@ -962,6 +964,9 @@ Public Class Devolucion
 
         Finally
 
+            If dr IsNot Nothing Then dr.Close()
+            ser.Cerrar(sqlc)
+
         End Try
 
         Return 0
@@ -1246,6 +1251,7 @@ Public Class Devolucion
                     Dim saldo3 As Decimal
 
                     dr = ZalroRex.Debitos_AnularDevolucion(codVenta, codempresa, codcobranza)
+                    Try
                     While dr.Read() And saldo1 > 0
 
                         saldo3 = dr("IMPORTECUOTA")
@@ -1273,6 +1279,9 @@ Public Class Devolucion
                         cmd.ExecuteNonQuery()
 
                     End While
+                    Finally
+                        dr.Close()
+                    End Try
 
                 End If
 
