@@ -30,6 +30,8 @@ Public Class Produccion
     Private iii As Integer
     Private formula As Long
     Private rendimiento As Decimal
+    ' Branch that receives the finished product. 0 means the order's own branch.
+    Private codSucursalIngreso As Long
 
     Public Sub New()
         cmd = New SqlCommand
@@ -274,7 +276,9 @@ Public Class Produccion
             cant = cantidad
             cant = cant.Replace(".", "")
             cant = cant.Replace(",", ".")
+            codSucursalIngreso = codSucursalDestino
             codOrdenProduccion = InsertarOrdenProduccion(codSucursalOrigen, fecha, dtMateriaPrima, codUsuario, codEmpresa, codProducto, cant)
+            codSucursalIngreso = 0
             '-------------------------
             '-- INSERTAR AUDITORIA
             '-------------------------
@@ -294,6 +298,7 @@ Public Class Produccion
             End Try
             InsertarProduccion = False
         Finally
+            codSucursalIngreso = 0
             ser.Cerrar(sqlc)
         End Try
     End Function
@@ -435,7 +440,7 @@ Public Class Produccion
                     " WHERE CODORDENPRODUCCION = " + codOrdenProduccion.ToString
         cmd.CommandText = sql
         cmd.ExecuteNonQuery()
-        InsertarIngresoProduccion(codOrdenProduccion, codSucursal, fecha, codUsuario, codEmpresa, codProducto, cantidad)
+        InsertarIngresoProduccion(codOrdenProduccion, If(codSucursalIngreso <> 0, codSucursalIngreso, codSucursal), fecha, codUsuario, codEmpresa, codProducto, cantidad)
 
         InsertarOrdenProduccion = codOrdenProduccion
     End Function
