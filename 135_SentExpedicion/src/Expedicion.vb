@@ -112,10 +112,10 @@ Public Class Expedicion
             ' MAX(CODExpedicion), which is 0 only when nothing matches, because codes start at 1.
             ' The UPDATE changes nothing when no DETPC row matches the IP.
             sql = "DECLARE @EXISTE INTEGER, @CONDICION INTEGER, @NUMEROCOMPROBANTE INTEGER, @NUMORDEN INTEGER, @CODIGO AS NUMERIC(18) " & _
-             "SET @CODIGO = (SELECT ISNULL(MAX(CODExpedicion), 0) + 1 FROM Expedicion) " & _
-             "SET @CONDICION = 10 SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM" & _
+             "SET @CODIGO = (SELECT ISNULL(MAX(CODExpedicion), 0) + 1 FROM Expedicion WITH (UPDLOCK, HOLDLOCK)) " & _
+             "SET @CONDICION = 10 SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM" & _
              " DETPC D WHERE D.CODEMPRESA = " & codEmpresa & " AND D.CODSUCURSAL = " & codSucursal & " AND D.IP = @PIP AND D.CODCOMPROBANTE = " & codComprobante & _
-             ") WHILE @CONDICION = 10 " & _
+             "), 1) WHILE @CONDICION = 10 " & _
              "	BEGIN " & _
              "		SELECT @EXISTE=ISNULL(MAX(CODExpedicion), 0) FROM Expedicion        WHERE NUMExpedicion = @NUMORDEN AND CODCOMPROBANTE = " & codComprobante & " AND CODSUCURSAL = " & codSucursal & " " & _
              "		IF @EXISTE = 0 " & _
@@ -317,7 +317,7 @@ Public Class Expedicion
         Catch e As Exception
             ' Rollback transaction 
             Try
-                myTrans.Rollback("EliminarExpedicions")
+                myTrans.Rollback("EliminarExpedicion")
             Catch ex2 As SqlException
                 If myTrans.Connection IsNot Nothing Then
                     Return False : Exit Function
@@ -530,7 +530,7 @@ Public Class Expedicion
         Catch
             ProductoSucursal = 0
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
     End Function
