@@ -178,11 +178,12 @@ Public Class OrdenProduccionDerivado
             myTrans.Commit()
             Return codigo
         Catch ex As Exception
-            ' If the rollback itself fails, 0 is returned without the message box.
+            ' If the rollback itself fails, the original error is still shown and 0 is returned.
             Try
                 myTrans.Rollback("InsertarOrden")
             Catch vacio As Exception
                 If Not myTrans.Connection Is Nothing Then
+                    MsgBox(ex.ToString)
                     Return 0
                 End If
             End Try
@@ -457,10 +458,10 @@ Public Class OrdenProduccionDerivado
         cmd.Parameters.Clear()
 
         If fecha <> Now.ToShortDateString Then
-            ' Every row passes codigo_Sucursal to FN_STOCK_SUCURSAL, not PS.CODSUCURSAL. Branches
+            ' Every row passes its own PS.CODSUCURSAL to FN_STOCK_SUCURSAL. Branches
             ' with zero or negative stock are not filtered out here.
             sql = "SELECT PS.CODSUCURSAL, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " & _
-                         "ISNULL(DBO.FN_STOCK_SUCURSAL(" & codigo_Sucursal & ", PS.CODPRODUCTO, CAST(@FECHA AS DATETIME), " & CODPOLLITO & ", " & CODPOLLO & "), 0) AS CANTIDAD " & _
+                         "ISNULL(DBO.FN_STOCK_SUCURSAL(PS.CODSUCURSAL, PS.CODPRODUCTO, CAST(@FECHA AS DATETIME), " & CODPOLLITO & ", " & CODPOLLO & "), 0) AS CANTIDAD " & _
                          "FROM PRODUCTOSUCURSAL PS INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PS.CODSUCURSAL " & _
                          "WHERE S.CODSUCURSALPERTENECE = " & codigo_Sucursal & " AND PS.CODPRODUCTO = " & codigo_producto & " ORDER BY PS.CANTIDAD ASC"
             cmd.Parameters.AddWithValue("@FECHA", If(fecha, ""))
