@@ -48,13 +48,13 @@ Public Class OrdenProduccionPasta
        @NUMEROCOMPROBANTE INTEGER, 
        @NUMORDEN INTEGER, 
        @CODIGO AS NUMERIC(18) 
-       SET @CODIGO = (SELECT ISNULL(MAX(CODORDENPRODUCCION), 0) + 1 FROM ORDENPRODUCCIONPASTA) 
+       SET @CODIGO = (SELECT ISNULL(MAX(CODORDENPRODUCCION), 0) + 1 FROM ORDENPRODUCCIONPASTA WITH (UPDLOCK, HOLDLOCK)) 
        SET @CONDICION = 10 
-       SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1, 1) AS ULTIMO FROM DETPC D 
+       SET @NUMORDEN = ISNULL((SELECT D.ULTIMO+1 AS ULTIMO FROM DETPC D 
        WHERE D.CODEMPRESA = " + CStr(codEmpresa) + " 
        AND D.CODSUCURSAL = " + CStr(codSucursalPertenece) + " 
        AND D.IP = @IP 
-       AND D.CODCOMPROBANTE = " + CStr(codComprobante) + ") 
+       AND D.CODCOMPROBANTE = " + CStr(codComprobante) + "), 1) 
        WHILE @CONDICION = 10 
 	    BEGIN 
 		    SELECT @EXISTE=ISNULL(MAX(CODORDENPRODUCCION),0) FROM ORDENPRODUCCIONPASTA 
@@ -184,9 +184,11 @@ Public Class OrdenProduccionPasta
                 ' The rollback uses the name given at BeginTransaction.
                 myTrans.Rollback("InsertarOrdenPasta")
             Catch exec As Exception
-                ' If the rollback itself fails while the connection is still set, 0 is returned
-                ' without showing the error.
+                ' If the rollback itself fails, both the rollback error and the original error
+                ' are shown and 0 is returned.
+                MsgBox(exec.ToString)
                 If Not myTrans.Connection Is Nothing Then
+                    MsgBox(ex.ToString)
                     Return 0
                 End If
             End Try
