@@ -39,7 +39,7 @@ Public Class Maquina
             ' The new CODMAQUINA is the highest code in the whole table plus one, across every
             ' company. On an empty table it is 1; if the highest is 41, the row gets 42.
             sql = "DECLARE @CODIGO AS VARCHAR(20) " & _
-                  "SET @CODIGO = (SELECT ISNULL(MAX(CODMAQUINA),0) + 1 FROM MAQUINA) " & _
+                  "SET @CODIGO = (SELECT ISNULL(MAX(CODMAQUINA),0) + 1 FROM MAQUINA WITH (UPDLOCK, HOLDLOCK)) " & _
                   "INSERT INTO MAQUINA(CODMAQUINA, CODUSUARIO, CODEMPRESA,CODSUCURSAL, NUMMAQUINA, DESMAQUINA, " & _
                   "TIPOMAQUINA, FECGRA, CHICA) "
             sql = sql + "VALUES (@CODIGO, " & Codigo_De_Usuario & ", " & Codigo_De_Empresa & ", " & Codigo_Sucursal & ", " & _
@@ -182,10 +182,10 @@ Public Class Maquina
               "ISNULL(M.CODSUCURSAL,0) AS CODSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " & _
               "RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, M.TIPOMAQUINA, T.DESTIPO " & _
               "FROM MAQUINA M INNER JOIN SUCURSAL S " & _
-              "ON M.CODSUCURSAL = S.CODSUCURSAL " & _
-              "INNER JOIN TIPOMAQUINA T ON T.CODTIPO = M.TIPOMAQUINA " & _
+              "ON M.CODSUCURSAL = S.CODSUCURSAL AND S.CODEMPRESA = M.CODEMPRESA " & _
+              "INNER JOIN TIPOMAQUINA T ON T.CODTIPO = M.TIPOMAQUINA AND T.CODEMPRESA = M.CODEMPRESA " & _
               "WHERE M.NUMMAQUINA = @NUMMAQUINA " & _
-              "AND M.CODSUCURSAL = " & codSucursal & " "
+              "AND M.CODSUCURSAL = " & codSucursal & " AND M.CODEMPRESA = " & Codigo_De_Empresa & " "
         Try
             cmd.Connection = sqlc
             cmd.CommandText = sql
@@ -216,6 +216,8 @@ Public Class Maquina
             da = New sqlclient.SqlDataAdapter(cmd)
             da.Fill(dtTipo)
         Catch ex As Exception
+        Finally
+            ser.Cerrar(sqlc)
         End Try
         Return (dtTipo)
     End Function
