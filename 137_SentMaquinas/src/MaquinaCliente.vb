@@ -87,9 +87,9 @@ Public Class MaquinaCliente
             Catch
             Finally
                 dr.Close()
-                ser.Cerrar(sqlc)
             End Try
         Finally
+            ser.Cerrar(sqlc)
         End Try
     End Function
     '************************************************* ELIMINAR MAQUINA CLIENTE ******************************************
@@ -110,7 +110,7 @@ Public Class MaquinaCliente
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
-            Auditoria.InsertarTabla("Tipo Maquina", "Sucursal: " & funcion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", Codigo_Sucursal, Codigo_Empresa), "Numero de maquina:" & CodCliente, 0, 0, 1, Codigo_Usuario, Codigo_Empresa, cmd)
+            Auditoria.InsertarTabla("Maquina por Cliente", "Sucursal: " & funcion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", Codigo_Sucursal, Codigo_Empresa), "Numero de maquina:" & CodMaquina, 0, 0, 1, Codigo_Usuario, Codigo_Empresa, cmd)
             myTrans.Commit()
             Return True
         Catch ex As Exception
@@ -146,12 +146,10 @@ Public Class MaquinaCliente
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
-            Auditoria.InsertarTabla("Tipo Maquina", "Sucursal: " & funcion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", Codigo_Sucursal, Codigo_Empresa), "Numero de maquina:" & CodMaquina, 0, 1, 0, Codigo_Usuario, Codigo_Empresa, cmd)
+            Auditoria.InsertarTabla("Maquina por Cliente", "Sucursal: " & funcion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", Codigo_Sucursal, Codigo_Empresa), "Numero de maquina:" & CodMaquina, 0, 1, 0, Codigo_Usuario, Codigo_Empresa, cmd)
             myTrans.Commit()
             Return True
         Catch ex As Exception
-            ' The dialog is modal, so the transaction stays open until the user closes it.
-            MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("ModificarMaquinaDet")
             Catch ex2 As SqlException
@@ -159,6 +157,9 @@ Public Class MaquinaCliente
                     Return False
                 End If
             End Try
+            ' The dialog is modal and is shown after the rollback, so no transaction stays open
+            ' while it is up.
+            MsgBox(ex.ToString)
             Return False
         Finally
             ser.Cerrar(sqlc)
@@ -182,6 +183,7 @@ Public Class MaquinaCliente
             da = New SqlDataAdapter(cmd)
             da.Fill(dt)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
