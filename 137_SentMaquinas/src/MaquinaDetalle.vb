@@ -118,6 +118,9 @@ Public Class MaquinaDetalle
                     ser.Cerrar(sqlc)
                 End Try
             Finally
+                If sqlc.State <> ConnectionState.Closed Then
+                    ser.Cerrar(sqlc)
+                End If
             End Try
         End With
     End Function
@@ -168,6 +171,18 @@ Public Class MaquinaDetalle
             ultimo = ultimo.Replace(",", ".")
             TIMBRADO = TIMBRADO.Replace(".", "")
             TIMBRADO = TIMBRADO.Replace(",", ".")
+            If Rango1 = "" Then
+                Rango1 = 0
+            End If
+            If Rango2 = "" Then
+                Rango2 = 0
+            End If
+            If ultimo = "" Then
+                ultimo = 0
+            End If
+            If TIMBRADO = "" Then
+                TIMBRADO = 0
+            End If
             sql = ""
             cmd.Parameters.Clear()
             ' A value of zero leaves that line's stored quantity unchanged. Only non-zero lines
