@@ -25,7 +25,7 @@ Public Class TipoMaquina
             sql = ""
             ' The new CODTIPO is the current maximum plus one, or 1 when the table is empty. It is
             ' computed in the same batch as the insert, inside the transaction.
-            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODTIPO), 0) + 1 FROM TIPOMAQUINA) " &
+            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODTIPO), 0) + 1 FROM TIPOMAQUINA WITH (UPDLOCK, HOLDLOCK)) " &
                   "INSERT INTO TIPOMAQUINA(CODTIPO, NUMTIPO, DESTIPO, CODUSUARIO, CODEMPRESA, FECGRA, CODPRODUCTO) " &
                   "VALUES(@CODIGO, @NUMTIPO, @DESTIPO, " & codUsuario & ", " & codEmpresa & ", GETDATE(), @CODPRODUCTO )"
             cmd.CommandText = sql
@@ -132,7 +132,7 @@ Public Class TipoMaquina
                 da.Fill(dtCodigo)
             End With
         Catch ex As Exception
-
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -153,7 +153,7 @@ Public Class TipoMaquina
                 da.Fill(dtDescripcion)
             End With
         Catch ex As Exception
-
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
