@@ -56,6 +56,7 @@ Public Class IngresoProductosTerminados
             "       AND D.CODSUCURSAL = " & codSucursalPertenece & " " & vbCrLf &
             "       AND D.IP = @IP " & vbCrLf &
             "       AND D.CODCOMPROBANTE = " & codComprobante & ") " & vbCrLf &
+            "       IF @NUMERO IS NULL SET @NUMERO = 1 " & vbCrLf &
             "       WHILE @CONDICION = 10 " & vbCrLf &
             "	    BEGIN " & vbCrLf &
             "		    SELECT @EXISTE=ISNULL(MAX(CODINGRESOPROTER),0) " & vbCrLf &
