@@ -339,8 +339,11 @@ Public Class IngresoPTerminado
 
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(dtCodigo)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(dtCodigo)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
         Return dtCodigo
     End Function
@@ -394,8 +397,8 @@ Public Class IngresoPTerminado
     End Function
 
     ''' <summary>
-    ''' Returns an open reader over the voucher's lines. The connection stays open, so the caller
-    ''' must close the reader and the connection. On error a message is shown and Nothing is
+    ''' Returns an open reader over the voucher's lines. The connection stays open until the caller
+    ''' closes the reader, which also closes the connection. On error a message is shown and Nothing is
     ''' returned.
     ''' </summary>
     Public Function CargarDetalle(ByVal codigo As Long) As SqlDataReader
@@ -411,10 +414,11 @@ Public Class IngresoPTerminado
                 " WHERE D.CODINGRESOPROTER = " & codigo & " "
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
         End Try
 
