@@ -153,9 +153,12 @@ Public Class Condicion
         sql = "SELECT CODCONDICION FROM CONDICIONPAGO WHERE CODEMPRESA = " & Codigo_de_la_Empresa & ""
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        ' A company with no conditions gives a table with no rows.
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            ' A company with no conditions gives a table with no rows.
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
     Public Function DsRecorrerDescripcion(Codigo_de_CONDICION As Long, Codigo_de_la_Empresa As Long) As DataSet
