@@ -216,10 +216,13 @@ Public Class SentConcepto
         da = New SqlDataAdapter
         ' This returns one table with only the codConcepto column for the company. It has no rows
         ' when the company has no entries.
-        da = New SqlDataAdapter("SELECT codConcepto FROM Concepto WHERE CODEMPRESA = " & cod_empresa & "", cnn)
-        ds = New DataSet
-        da.Fill(ds)
-        objBD.Cerrar(cnn)
+        Try
+            da = New SqlDataAdapter("SELECT codConcepto FROM Concepto WHERE CODEMPRESA = " & cod_empresa & "", cnn)
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            objBD.Cerrar(cnn)
+        End Try
 
         Return ds
 
