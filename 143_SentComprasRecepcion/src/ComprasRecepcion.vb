@@ -175,6 +175,10 @@ Public Class ComprasRecepcion
                 '*********************************************************************************************************************************************************************
                 coheficiente = max.TraeImporte("I.COHEFICIENTE", "IVA I, PRODUCTOS PR ", "PR.CODPRODUCTO", _
                                 CLng(detalles.Rows(i).Item("CODPRODUCTO")) & " AND I.CODIVA = PR.CODIVA ", codigo_empresa)
+                costobruto = detalles.Rows(i).Item("costobruto")
+                costobrutodivcoheficiente = costobruto
+                costobrutodivcoheficiente = costobrutodivcoheficiente.Replace(".", "")
+                costobrutodivcoheficiente = costobrutodivcoheficiente.Replace(",", ".")
                 If coheficiente > 0 Then
                     '************************************************************************AUMENTADO
                     costobruto = detalles.Rows(i).Item("costobruto")
@@ -188,7 +192,7 @@ Public Class ComprasRecepcion
                 End If
                 '************************************************************************AUMENTADO
                 If codigo_moneda <> monedaCosto Then
-                    costobruto = Math.Round(costobruto * CDec(cotizacion1) / CDec(cotizacion2), 5)
+                    costobruto = Math.Round(costobruto * Decimal.Parse(cotizacion1, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture) / Decimal.Parse(cotizacion2, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture), 5)
                     costobrutodivcoheficiente = costobruto
                     costobrutodivcoheficiente = costobrutodivcoheficiente.Replace(".", "")
                     costobrutodivcoheficiente = costobrutodivcoheficiente.Replace(",", ".")
@@ -318,8 +322,8 @@ Public Class ComprasRecepcion
                         '***************************************************************************************************************************************
                         If codigo_moneda <> monedaPrecio Then
                             Dim precioventadivcoheficiente As Decimal
-                            precioventadivcoheficiente = precioventa
-                            precioventadivcoheficiente = Math.Round(precioventadivcoheficiente * CDec(cotizacion1) / CDec(cotizacion2), 5)
+                            precioventadivcoheficiente = Decimal.Parse(precioventa, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture)
+                            precioventadivcoheficiente = Math.Round(precioventadivcoheficiente * Decimal.Parse(cotizacion1, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture) / Decimal.Parse(cotizacion2, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture), 5)
                             precioventa = precioventadivcoheficiente
                             precioventa = precioventa.Replace(".", "")
                             precioventa = precioventa.Replace(",", ".")
@@ -330,7 +334,7 @@ Public Class ComprasRecepcion
 
                             'AUMENTADO
                             Dim precioventadivcoheficiente As Decimal
-                            precioventadivcoheficiente = precioventa
+                            precioventadivcoheficiente = Decimal.Parse(precioventa, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture)
                             precioventadivcoheficiente = Math.Round(precioventadivcoheficiente / coheficiente, 5)
                             precioventa = precioventadivcoheficiente
                             precioventa = precioventa.Replace(".", "")
@@ -487,7 +491,7 @@ Public Class ComprasRecepcion
 
                 End While
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
 
@@ -669,7 +673,7 @@ Public Class ComprasRecepcion
 
             ' Rows keyed by CODRECEPCION are deleted before the header row.
             sql = "" ' Inicializacion del objeto sql
-            sql = "DELETE FROM COMPRASPORCENPRECIO WHERE CODRECEPCION = " & codigo & ""
+            sql = "DELETE FROM COMPRASRECEPCIONPORCENPRECIO WHERE CODRECEPCION = " & codigo & ""
 
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
@@ -790,11 +794,12 @@ Public Class ComprasRecepcion
             ' The reader is returned with its connection open, and the caller must close it. On
             ' error a message is shown and Nothing is returned.
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn) ' Cierre de conexion
         Finally
         End Try
     End Function
@@ -960,11 +965,12 @@ Public Class ComprasRecepcion
 
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn) ' Cierre de conexion
         Finally
         End Try
     End Function
@@ -986,11 +992,12 @@ Public Class ComprasRecepcion
 
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn) ' Cierre de conexion
         Finally
         End Try
     End Function
@@ -1013,10 +1020,11 @@ Public Class ComprasRecepcion
 
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn) ' Cierre de conexion
         Finally
         End Try
     End Function
@@ -1152,12 +1160,14 @@ Public Class ComprasRecepcion
                 "FROM PRODUCTOS AS P " & _
                 "WHERE P.CODPRODUCTO = " & codigo_de_producto & " AND P.CODEMPRESA = " & codigo_empresa & ""
 
-        ' There is no Try here, so a query error propagates to the caller.
-        da = New SqlDataAdapter(sql, cnn)
-        ds = New DataSet
-        da.Fill(ds)
-
-        ser.Cerrar(cnn) ' Cierre de conexion
+        ' A query error propagates to the caller.
+        Try
+            da = New SqlDataAdapter(sql, cnn)
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn) ' Cierre de conexion
+        End Try
         Return ds
     End Function
 
