@@ -36,6 +36,7 @@ Public Class MonedasIxmelix
     ByVal codEmpresa As Long) As Boolean
 
         ser.Abrir(sqlc)
+        Try
         myTrans = sqlc.BeginTransaction(IsolationLevel.ReadUncommitted, "InsertarMoneda")
         cmd.Connection = sqlc
         cmd.Transaction = myTrans
@@ -55,7 +56,6 @@ Public Class MonedasIxmelix
             auxdecimal = 0
         End If
 
-        Try
             sql = ""
             ' The new CODMONEDA is the highest in the whole table plus one, not per company, and 1
             ' when the table is empty; with a top code of 7 the new row gets 8.
@@ -233,6 +233,7 @@ Public Class MonedasIxmelix
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch e As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -257,6 +258,7 @@ Public Class MonedasIxmelix
             da = New SqlDataAdapter(cmd)
             da.Fill(ds)
         Catch e As Exception
+            Throw
 
         Finally
             ser.Cerrar(sqlc)
