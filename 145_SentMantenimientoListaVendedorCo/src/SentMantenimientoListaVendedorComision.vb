@@ -292,9 +292,9 @@ Public Class SentMantenimientoListaVendedorComision
             Catch
             Finally
                 dr.Close()
-                ser.Cerrar(sqlc)
             End Try
         Finally
+            ser.Cerrar(sqlc)
         End Try
     End Function
 
@@ -350,9 +350,9 @@ Public Class SentMantenimientoListaVendedorComision
             Catch
             Finally
                 dr.Close()
-                ser.Cerrar(sqlc)
             End Try
         Finally
+            ser.Cerrar(sqlc)
         End Try
     End Function
 
@@ -447,7 +447,7 @@ Public Class SentMantenimientoListaVendedorComision
 
     ''' <summary>
     ''' Lists products of the supplier with codlineanegocio 2 and actualizarstock 1. The reader is
-    ''' returned open on a local connection that this method does not close; the caller owns both.
+    ''' returned open on a local connection, which is closed when the caller closes the reader.
     ''' Errors are rethrown with the original text instead of being shown.
     ''' </summary>
     Public Function ObtenerProductos(ByVal CodProveedor As String, ByVal Empcodigo As Long) As SqlClient.SqlDataReader
@@ -464,8 +464,9 @@ Public Class SentMantenimientoListaVendedorComision
             cmd1.Connection = sqlc1
             cmd1.CommandText = sql
             cmd1.Parameters.AddWithValue("@CodProveedor", CodProveedor)
-            dr = cmd1.ExecuteReader
+            dr = cmd1.ExecuteReader(CommandBehavior.CloseConnection)
         Catch ex As Exception
+            ser.Cerrar(sqlc1)
             Throw New Exception(ex.ToString)
         End Try
         Return dr
