@@ -21,11 +21,12 @@ Public Class Medidores
         Dim ID As Long
 
         ser.Abrir(sqlc)
+        Try
 
         Dim fecha As Date = Date.Now.Date
-        ' Snapshot isolation only works if the database allows it. The name given here must match
-        ' the one passed to Rollback.
-        myTrans = sqlc.BeginTransaction(IsolationLevel.Snapshot, "InsertarMedidores")
+        ' The MAX read below takes update and range locks, so concurrent inserts wait for each
+        ' other. The name given here must match the one passed to Rollback.
+        myTrans = sqlc.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarMedidores")
         cmd.Connection = sqlc
         cmd.Transaction = myTrans
 
@@ -39,7 +40,6 @@ Public Class Medidores
             codproducto = "NULL"
         End If
 
-        Try
             cmd.Parameters.Clear()
             cmd.Parameters.AddWithValue("@NUMMEDIDOR", If(codigo, ""))
             cmd.Parameters.AddWithValue("@DESMEDIDOR", If(descripcion, ""))
@@ -48,7 +48,7 @@ Public Class Medidores
             ' The new code is MAX+1 over the whole table, and 1 when the table is empty (e.g. max
             ' 41 gives 42). The closing SELECT returns it to the reader.
             sql = "DECLARE @CODIGO AS NUMERIC(18) " & _
-            "SET @CODIGO = (SELECT ISNULL(MAX(CODMEDIDOR), 0) + 1 FROM Medidores) " & _
+            "SET @CODIGO = (SELECT ISNULL(MAX(CODMEDIDOR), 0) + 1 FROM Medidores WITH (UPDLOCK, HOLDLOCK)) " & _
             "INSERT INTO Medidores(CODMEDIDOR, NUMMEDIDOR, DESMEDIDOR, CODUSUARIO, " & _
             "CODEMPRESA, FECGRA, CODPRODUCTO, ACTIVO) VALUES(@CODIGO, @NUMMEDIDOR, @DESMEDIDOR, " & codUsuario & _
             ", " & codEmpresa & ", GETDATE(), " & codproducto & ", " & Activo & ")" & _
@@ -102,6 +102,7 @@ Public Class Medidores
     Public Function Modificar(ByVal codigo As Long, ByVal numcodigo As String, ByVal descripcion As String, ByVal codUsuario As Long, ByVal codEmpresa As Long, _
                               ByVal codproducto As String, ByVal Activo As Integer) As Boolean
         ser.Abrir(sqlc)
+        Try
         myTrans = sqlc.BeginTransaction(IsolationLevel.Snapshot, "ModificarMedidores")
         cmd.Connection = sqlc
         cmd.Transaction = myTrans
@@ -114,7 +115,6 @@ Public Class Medidores
             codproducto = "NULL"
         End If
 
-        Try
             cmd.Parameters.Clear()
             cmd.Parameters.AddWithValue("@DESMEDIDOR", If(descripcion, ""))
 
@@ -222,6 +222,7 @@ Public Class Medidores
             da.Fill(dtDescripcion)
 
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
