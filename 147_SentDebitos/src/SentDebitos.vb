@@ -438,11 +438,14 @@ Public Class SentDebitos
                  + "  AND D.CODTIPOCHEQUE = DT.CODTIPOCHEQUE AND D.CODTIPODEBITO = TD.CODTIPODEBITO AND D.NUMCUENTA = CB.NUMCUENTA  " _
                  + " AND B.CODBANCO = CB.CODBANCO AND M.CODMONEDA = CB.CODMONEDA "
 
-        da = New SqlDataAdapter(sql, cnn)
-        da.SelectCommand.Parameters.Add(New SqlParameter("@CODDEBITO", "" & codigo_de_busqueda))
-        ds = New DataSet
-        da.Fill(ds)
-        accesoBD.Cerrar(cnn)
+        Try
+            da = New SqlDataAdapter(sql, cnn)
+            da.SelectCommand.Parameters.Add(New SqlParameter("@CODDEBITO", "" & codigo_de_busqueda))
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            accesoBD.Cerrar(cnn)
+        End Try
         Return ds
     End Function
     'NO SACAR
@@ -546,7 +549,7 @@ Public Class SentDebitos
 
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
         End Try
