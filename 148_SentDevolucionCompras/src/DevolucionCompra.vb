@@ -54,7 +54,7 @@ Public Class DevolucionCompra
               " DC.TOTALEXENTA AS TOTALEXENTA,DC.TOTALGRAVADA AS TOTALGRAVADA, " & _
               " DC.TOTALIVA AS TOTALIVA, DC.TOTALDESCUENTO AS TOTALDESCUENTO, " & _
               " ISNULL(DC.PORCENTAJEDESCUENTO,0) AS PORCENTAJEDESCUENTO,DC.TOTALDEVOLUCION AS TOTALDEVOLUCION, " & _
-              " DC.COTIZACION1 AS COTIZACION1, DC.COTIZACION1 AS COTIZACION2, DC.CODCOMPROBANTE AS CODCOMPROBANTE, " & _
+              " DC.COTIZACION1 AS COTIZACION1, DC.COTIZACION2 AS COTIZACION2, DC.CODCOMPROBANTE AS CODCOMPROBANTE, " & _
               " RTRIM(TC.NUMTIPOCOMPRO) AS NUMCOMPROBANTE, RTRIM(TC.DESCOMPROBANTE) AS DESCOMPROBANTE, " & _
               " DC.CODPROVEEDOR AS CODPROVEEDOR, RTRIM(PRO.NOMBRE) AS PROVEEDOR, RTRIM(PRO.NUMPROVEEDOR) AS NUMPROVEEDOR, " & _
               " ISNULL(DC.CODCOMPRA,0) AS CODCOMPRA, ISNULL(C.NUMCOMPRA,'') AS NUMCOMPRA, ISNULL(RTRIM(T.NUMTIPOCOMPRO),'') AS COMPROBANTECOMPRA, " & _
@@ -101,7 +101,7 @@ Public Class DevolucionCompra
               "WHERE D.CODDEVOLUCION = " & codigo_Devolucion & ""
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
 
@@ -122,7 +122,7 @@ Public Class DevolucionCompra
               " GROUP BY DD.CODPRODUCTO"
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch
         Finally
@@ -150,7 +150,7 @@ Public Class DevolucionCompra
               "  AND PRO.CODEMPRESA = " & EmpCodigo & " "
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
 
@@ -227,7 +227,7 @@ Public Class DevolucionCompra
                   codusuario & ", " & codempresa & ", " & codcompra & ", " & codmoneda & ", " & _
                   codsucursal & ", @NUMERO, CAST(@FECHA AS DATETIME), " & _
                   "@TOTALEXENTA, @TOTALGRAVADA, " & " @TOTALIVA, @TOTALDESCUENTO, " & _
-                  "@TOTALDEVOLUCION, " & cotizacion1 & ", " & "" & cotizacion2 & ", GETDATE()) " & _
+                  "@TOTALDEVOLUCION, " & cotizacion1.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & "" & cotizacion2.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", GETDATE()) " & _
                   "UPDATE DETPC SET ULTIMO =  @numero " & _
                   "WHERE IP = '" & ip & "' AND CODEMPRESA = " & codempresa & " " & _
                   "AND CODSUCURSAL = " & Sucursal & " AND CODCOMPROBANTE = " & codcomprobante & " " & _
@@ -352,7 +352,7 @@ Public Class DevolucionCompra
                 cmd2.CommandText = sql
                 cmd2.ExecuteNonQuery()
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             End Try
 
             tran.Commit()
@@ -454,6 +454,7 @@ Public Class DevolucionCompra
                     cmd2.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Throw
                 End Try
             Next
 
@@ -496,8 +497,8 @@ Public Class DevolucionCompra
                   " TOTALIVA = @TOTALIVA, " & _
                   " TOTALDESCUENTO = @TOTALDESCUENTO, " & _
                   " TOTALDEVOLUCION = @TOTALDEVOLUCION, " & _
-                  " COTIZACION1 = " & cotizacion1 & ", " & _
-                  " COTIZACION2 = " & cotizacion2 & ", " & _
+                  " COTIZACION1 = " & cotizacion1.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & _
+                  " COTIZACION2 = " & cotizacion2.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & _
                   " FECGRA = GETDATE() " & _
                   " WHERE CODDEVOLUCION = " & coddevolucion & " "
             Try
@@ -505,6 +506,7 @@ Public Class DevolucionCompra
                 cmd2.ExecuteNonQuery()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Throw
             End Try
 
             For i = 0 To detalles.Rows.Count - 1
@@ -553,6 +555,7 @@ Public Class DevolucionCompra
                     cmd2.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Throw
                 End Try
 
             Next
