@@ -131,8 +131,11 @@ Public Class ModuloSistema
         da = New SqlDataAdapter("SELECT RTRIM(CODMODULO) As CODMODULO FROM MODULOSISTEMAS", cnn)
         ds = New DataSet
         ' Fill leaves an already open connection open, so it is closed explicitly afterwards.
-        da.Fill(ds)
-        cnn.Close()
+        Try
+            da.Fill(ds)
+        Finally
+            cnn.Close()
+        End Try
         Return ds
     End Function
     'FINAL METODO DE RECORRER CODIGO' 
@@ -148,8 +151,11 @@ Public Class ModuloSistema
             "CODMODULO = " & Codigo_De_Modulos
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet()
-        da.Fill(ds)
-        cnn.Close()
+        Try
+            da.Fill(ds)
+        Finally
+            cnn.Close()
+        End Try
         Return ds
     End Function
     'FINAL METODO QUE CARGA LOS DATOS'
