@@ -202,6 +202,8 @@ Public Class SentCiudadIxmelix
             da.Fill(dtDepartamento)
         Catch ex As Exception
 
+        Finally
+            ser.Cerrar(sqlc)
         End Try
         Return dtDepartamento
     End Function
@@ -220,6 +222,8 @@ Public Class SentCiudadIxmelix
             da.Fill(dtDepartamento)
         Catch ex As Exception
 
+        Finally
+            ser.Cerrar(sqlc)
         End Try
         Return dtDepartamento
     End Function
