@@ -289,6 +289,7 @@ Public Class transferencia
             cmd.Parameters.AddWithValue("@ESTABLECIMIENTO", If(establecimiento, ""))
             cmd.ExecuteNonQuery()
             cmd.Transaction.Commit()
+            Return codTransferencia
         Catch ex As Exception
             Try
                 myTrans.Rollback("GenerarRemision")
@@ -303,6 +304,7 @@ Public Class transferencia
                 "codigo_sucursal =" & codigo_sucursal & "," & vbNewLine &
                 "codigo_usuario =" & codigo_usuario & "," & vbNewLine &
                 "codigo_empresa =" & codigo_empresa, vbInformation)
+            Return 0
         Finally
             Try
                 cnn.Close()
@@ -354,7 +356,7 @@ Public Class transferencia
         Dim codV As String
 
         Try
-            Dim version As String = sentFuncion.Descripcion_Tabla("VERSION", "SISTEMAS", "CODSISTEMAS", "2", codigo_empresa, True) = ""
+            Dim version As String = sentFuncion.Descripcion_Tabla("VERSION", "SISTEMAS", "CODSISTEMAS", "2", codigo_empresa, True)
 
             If CodOrden = "" Then : CodOrden = "NULL" : End If
             If CODCHOFER = "" Then : CODCHOFER = "NULL" : End If
@@ -1173,7 +1175,7 @@ Public Class transferencia
         sql = "select v.codtransferencia, v.codproducto, v.cantidadtranferencia, isnull(v.costopromedio,0) as costopromedio, v.costoultimo, rtrim(p.codigobarra) as codigobarra, isnull(rtrim(p.desproducto),'') as desproducto, p.codmoneda, p.codiva, isnull(V.codusuariocheck, 0) as codusuariocheck, isnull(u.desusuario, '') as desusuariocheck from transferenciasdetalle v inner join productos p on v.codproducto = p.codproducto left outer join usuario u on u.codusuario = v.codusuariocheck where v.codtransferencia = " & codigo_transferencia & " order by V.LINEANUMERO "
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
         End Try
@@ -1186,7 +1188,7 @@ Public Class transferencia
         sql = "select v.codtransferencia, v.codproducto, v.cantidadtranferencia, isnull(v.costopromedio,0) as costopromedio, v.costoultimo, rtrim(p.codigobarra) as codigobarra, isnull(rtrim(p.desproducto),'') as desproducto, p.codmoneda, p.codiva, isnull(V.codusuariocheck, 0) as codusuariocheck from transferenciasdetalle v, productos p where v.codtransferencia = " & codigo_transferencia & " and v.codproducto = p.codproducto order by V.LINEANUMERO "
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
         End Try
@@ -1248,9 +1250,11 @@ Public Class transferencia
         sql = "SELECT PS.CANTIDAD FROM PRODUCTOSUCURSAL PS WHERE PS.CODPRODUCTO = " & codigo_de_producto & " AND PS.CODSUCURSAL = " & codigo_sucursal & " "
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
-        Catch
+        Catch ex As Exception
+            ser.Cerrar(cnn)
+            Throw
         Finally
         End Try
     End Function
@@ -1272,7 +1276,7 @@ Public Class transferencia
             "AND OD.CODORDENTRANSFER = " & codigo_orden & " order by OD.LINEANUMERO "
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
