@@ -50,10 +50,10 @@ Public Class MantenimientoVcto
 
         ' Vcto must arrive as dd/MM/yyyy; the day is replaced by the month's last day, so
         ' "15/02/2024" becomes "29/02/2024". The batch is always stored at month end.
-        Dim dias As String = DateTime.DaysInMonth(Vcto.Substring(6, 4), Vcto.Substring(3, 2))
-        Vcto = dias & "/" & Vcto.Substring(3, 2) & "/" & Vcto.Substring(6, 4)
-
         Try
+            Dim dias As String = DateTime.DaysInMonth(Vcto.Substring(6, 4), Vcto.Substring(3, 2))
+            Vcto = dias & "/" & Vcto.Substring(3, 2) & "/" & Vcto.Substring(6, 4)
+
             'se corrige el vcto
             'primero se corrige el vcto en vcto
             If CDbl(funcion.ExecuteScalar("SELECT CODPRODUCTO FROM PRODUCTOSUCURSALVENCIMIENTO WHERE CODPRODUCTO = " & CodProducto & " AND FECHAVCTO = '" & Vcto & "' AND LOTE = '" & Replace(Lote, "'", "''") & "' AND CODSUCURSAL = " & CodSucursal)) > 0 Then
@@ -119,6 +119,7 @@ Public Class MantenimientoVcto
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCodigo)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -137,6 +138,7 @@ Public Class MantenimientoVcto
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
