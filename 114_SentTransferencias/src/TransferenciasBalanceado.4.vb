@@ -353,7 +353,9 @@ Partial Public Class TransferenciasBalanceado
         Catch ex As Exception
             Return CDec(0)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then
+                dr.Close()
+            End If
             ser.Cerrar(sqlc)
         End Try
     End Function
