@@ -280,7 +280,7 @@ Partial Public Class TransferenciasProduccion
                                           "           ULTIMOINVENTARIO,UBICACION,FECGRA,COSTOPPALCIERRE,CANTIDADLIMITE, CODSUCLOTE) " & vbCrLf & _
                                           "	        VALUES(@CODPRODUCTO,@CODSUCURSAL,@CANTIDAD,0,@FECHA,NULL,GETDATE(),0,NULL, NULL )  " & vbCrLf & _
                                           "END "
-                ElseIf CodLote = CodLoteOrigen Then
+                ElseIf CodLote = CodLoteOrigen And CodLote <> "NULL" Then
                     'Resta el stock en la sucursal origen
                     sql = sql & "SET @CODPRODUCTO = " & detalles.Rows(I).Item("Codproducto") & " " & vbCrLf & _
                                             "SET @CODSUCURSAL = " & SucursalOrigen & " " & vbCrLf & _
