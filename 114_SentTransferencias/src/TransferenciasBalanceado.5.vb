@@ -338,12 +338,11 @@ Partial Public Class TransferenciasBalanceado
                     End If
                 Next
                 ' When the transfer currency differs from the production's, the total is
-                ' converted as 400 × cotizacion1 / the production's COTIZACION1. Here
-                ' cotizacion1 is a String that VB converts with the current culture, while the
-                ' INSERT converts it in SQL.
+                ' converted as 400 × cotizacion1 / the production's COTIZACION1. cotizacion1 is
+                ' invariant text, read here as the INSERT reads it in SQL.
                 If codMoneda <> codMonedaProduccion Then
                     cotizacionMoneda = funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", codProduccion, codEmpresa)
-                    costoNetoDetallesTotal = (costoNetoDetallesTotal * cotizacion1) / cotizacionMoneda
+                    costoNetoDetallesTotal = (costoNetoDetallesTotal * Decimal.Parse(cotizacion1, System.Globalization.CultureInfo.InvariantCulture)) / cotizacionMoneda
                 End If
                 ' This per-unit figure is what gets subtracted below. Lines of 100 × 2.5 and
                 ' 50 × 3 give 400, and with cantidadFecha 1000 the cost drops by 0.4. A zero
