@@ -254,7 +254,7 @@ Partial Public Class TransferenciasBalanceado
                     ' Converts the last row's cost into the record's currency. Example: cost 10,
                     ' cotizacion1 "7000", record rate 1 gives 70000. A zero record rate makes the
                     ' conversion throw and roll back.
-                    CostoPromConcostoInicial = CostoPromConcostoInicial * CType(cotizacion1, Double) / cotizDestino
+                    CostoPromConcostoInicial = CostoPromConcostoInicial * Decimal.Parse(cotizacion1, Globalization.CultureInfo.InvariantCulture) / cotizDestino
 
                 End If
 
