@@ -328,7 +328,7 @@ Partial Public Class TransferenciasBalanceado
                     Dim vCotizToma As Decimal
                     vCotizToma = funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", CodProduccion, CodEmpresa)
 
-                    costoTotal = costoTotal * Cotizacion1 / vCotizToma
+                    costoTotal = costoTotal * Decimal.Parse(Cotizacion1, Globalization.CultureInfo.InvariantCulture) / vCotizToma
                 End If
                 If cantActParaCosto > 0 Then
                     costoTotal = costoTotal / cantActParaCosto
@@ -461,7 +461,7 @@ Partial Public Class TransferenciasBalanceado
                 If CodMoneda <> CODMONEDALOTEORIGEN Then
                     Dim vCotizToma As Decimal
                     vCotizToma = funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", CodProduccion, CodEmpresa)
-                    costoTotal = costoTotal * Cotizacion1 / vCotizToma
+                    costoTotal = costoTotal * Decimal.Parse(Cotizacion1, Globalization.CultureInfo.InvariantCulture) / vCotizToma
                 End If
                 If cantActParaCosto > 0 Then
                     costoTotal = costoTotal / cantActParaCosto
@@ -634,7 +634,7 @@ Partial Public Class TransferenciasBalanceado
                 If CodMoneda <> CODMONEDALOTEORIGEN Then
                     Dim vCotizToma As Decimal
                     vCotizToma = funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", CodProduccion, CodEmpresa)
-                    costoTotal = costoTotal * Cotizacion1 / vCotizToma
+                    costoTotal = costoTotal * Decimal.Parse(Cotizacion1, Globalization.CultureInfo.InvariantCulture) / vCotizToma
                 End If
                 If cantActParaCosto > 0 Then
                     costoTotal = costoTotal / cantActParaCosto
@@ -713,7 +713,7 @@ Partial Public Class TransferenciasBalanceado
                 If CodMoneda <> CODMONEDALOTEORIGEN Then
                     Dim vCotizToma As Decimal
                     vCotizToma = funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", CodProduccion, CodEmpresa)
-                    cost_p = cost_p * Cotizacion1 / vCotizToma
+                    cost_p = cost_p * Decimal.Parse(Cotizacion1, Globalization.CultureInfo.InvariantCulture) / vCotizToma
                 End If
                 Dim nuevoCostoFinal As Decimal
                 If CANTIDAD_actual = 0 Then
