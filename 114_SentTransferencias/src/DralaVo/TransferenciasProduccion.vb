@@ -114,7 +114,7 @@ Partial Public Class TransferenciasProduccion
                 ' value whose conversion throws.
                 If codMoneda <> codMonedaProd Then
                     Dim cotizacionProd As Decimal = funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", codigoProduccion, codEmpresa)
-                    costoTotalItem = (costoTotalItem * CDbl(cotizacion1)) / Convert.ToDouble(cotizacionProd)
+                    costoTotalItem = (costoTotalItem * Double.Parse(cotizacion1, Globalization.CultureInfo.InvariantCulture)) / Convert.ToDouble(cotizacionProd)
                 End If
 
                 ' Spreads the value over the birds in production: 200 / 1000 = 0.2 per unit, the
@@ -243,7 +243,7 @@ Partial Public Class TransferenciasProduccion
 
                 If codMoneda <> codMonedaProd Then
                     Dim cotizacionProd As Decimal = funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONGALLINA", "CODPRODUCCION", codigoProduccion, codEmpresa)
-                    costoTotalItem = (costoTotalItem * CDbl(cotizacion1)) / Convert.ToDouble(cotizacionProd)
+                    costoTotalItem = (costoTotalItem * Double.Parse(cotizacion1, Globalization.CultureInfo.InvariantCulture)) / Convert.ToDouble(cotizacionProd)
                 End If
 
                 costoTotalItem /= cantidadActualProd
