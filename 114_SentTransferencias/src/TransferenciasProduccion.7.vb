@@ -400,9 +400,9 @@ Partial Public Class TransferenciasProduccion
 
                 cmd.CommandText = sql
                 cmd.Parameters.Clear()
-                cmd.Parameters.AddWithValue("@NUMTICKETBAL", NUMTICKETBAL)
+                cmd.Parameters.AddWithValue("@NUMTICKETBAL", NUMTICKETBAL.Trim)
                 cmd.Parameters.AddWithValue("@FECHA", If(FECHA, ""))
-                cmd.Parameters.AddWithValue("@NUMBASCULA", NUMBASCULA)
+                cmd.Parameters.AddWithValue("@NUMBASCULA", NUMBASCULA.Trim)
                 cmd.Parameters.AddWithValue("@BASCULA", NUMBASCULA.Trim)
                 cmd.Parameters.AddWithValue("@TICKET", NUMTICKETBAL.Trim)
                 cmd.Parameters.AddWithValue("@ORIGEN", EMPORINGEN.Trim)
