@@ -262,4 +262,26 @@ Public Class MovimientosTests
         Assert.Equal({antes(0) - 3, antes(1) - 3, antes(2) + 3, antes(3) + 3}, {stock(31, 1), stock(32, 1), stock(31, 2), stock(32, 2)})
     End Sub
 
+    ''' <summary>
+    ''' A transfer saved through SentTransferencia's insertar (the Transferencia screen's save) stores the
+    ''' system's version, SISTEMAS.VERSION of CODSISTEMAS 2, in TRANFERENCIA.VERSION, not the text of a
+    ''' comparison (True or False).
+    ''' </summary>
+    <Fact>
+    Public Sub Transferencia_GuardaLaVersionDelSistema()
+        Ejecutar("IF NOT EXISTS (SELECT 1 FROM SISTEMAS WHERE CODSISTEMAS = 2) INSERT INTO SISTEMAS (CODSISTEMAS, CODEMPRESA, NUMSISTEMAS, DESSISTEMAS, VERSION) VALUES (2, 1, '92', 'STOCK', '5.4.1')")
+        Dim detalles As New DataTable
+        For Each columna In {"Codproducto", "Cantidad", "costopromedio", "Costo"}
+            detalles.Columns.Add(columna)
+        Next
+        detalles.Rows.Add(31, 1, 900, 1000)
+        Dim codigo As Long
+        Using New Cultura("es-PY")
+            Sesion.Cerrar(Sub() codigo = New SentTransferencia.transferencia().insertar(1, 1, 1, 1, 1, 2, 43, "9001", Date.Today, Date.Today, "1", "1", "1000", detalles,
+                                                                                       "001", 1, "", "", "", "", "", "", "", ""))
+        End Using
+        Assert.NotEqual(0L, codigo)
+        Assert.Equal("5.4.1", CStr(Ejecutar("SELECT RTRIM(VERSION) FROM TRANFERENCIA WHERE CODTRANSFERENCIA = " & codigo)))
+    End Sub
+
 End Class
