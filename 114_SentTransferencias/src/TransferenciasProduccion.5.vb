@@ -473,7 +473,7 @@ Partial Public Class TransferenciasProduccion
         Catch ex As Exception
             Return 0
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             'CERRAR CONEXION
             ser.Cerrar(sqlc)
         End Try
