@@ -219,17 +219,17 @@ Partial Public Class TransferenciasProduccion
                 ' out below. An empty table throws here, and the batch is rolled back.
                 Dim codproducto As Int64 = detalles.Rows(0).Item("CodProducto")
                 For i = 0 To detalles.Rows.Count - 1
-                    ' Without a division, an empty match is not an error: it stores a quantity and
-                    ' cost of 0.
+                    ' An empty match is not an error: it stores a quantity and cost of 0.
                     If (detalles.Rows(i).Item("CodProducto") <> CODPOLLITO) And (detalles.Rows(i).Item("CodProducto") <> CODPOLLO) Then
                         Ii = Ii + 1
                         Cantidad = Cantidad + CDec(detalles.Rows(i).Item("Cantidad"))
-                        Costom = Costom + CDec(detalles.Rows(i).Item("CostoPromedio"))
                         CostoT = CostoT + CDec(detalles.Rows(i).Item("Cantidad")) * CDec(detalles.Rows(i).Item("CostoPromedio"))
                     End If
                 Next
-                ' Costom is a sum of row costs, not an average. Costs 2 and 3 with quantities 4
-                ' and 6 give Costom 5, Cantidad 10 and CostoT 26, the sum of quantity times cost per row.
+                ' CostoT sums quantity times row cost, and Costom is CostoT over the summed
+                ' quantity. Costs 2 and 3 with quantities 4 and 6 give CostoT 26, Cantidad 10 and
+                ' Costom 2.6.
+                If Cantidad <> 0 Then Costom = CostoT / Cantidad
                 sCostoT = Math.Round(CostoT, 5).ToString
                 sCostoT = sCostoT.Replace(".", "")
                 sCostoT = sCostoT.Replace(",", ".")
@@ -313,11 +313,12 @@ Partial Public Class TransferenciasProduccion
                     If (detalles.Rows(i).Item("CodProducto") <> CODPOLLITO) And (detalles.Rows(i).Item("CodProducto") <> CODPOLLO) Then
                         Ii = Ii + 1
                         Cantidad = Cantidad + CDec(detalles.Rows(i).Item("Cantidad"))
-                        Costom = Costom + CDec(detalles.Rows(i).Item("CostoPromedio"))
                         CostoT = CostoT + CDec(detalles.Rows(i).Item("Cantidad")) * CDec(detalles.Rows(i).Item("CostoPromedio"))
                     End If
                 Next
-                ' As in the chick version, CostoT is the sum of quantity times cost per row.
+                ' As in the chick version, CostoT sums quantity times row cost, and Costom is
+                ' CostoT over the summed quantity.
+                If Cantidad <> 0 Then Costom = CostoT / Cantidad
                 sCostoT = Math.Round(CostoT, 5).ToString
                 sCostoT = sCostoT.Replace(".", "")
                 sCostoT = sCostoT.Replace(",", ".")
