@@ -942,10 +942,10 @@ Partial Public Class TransferenciasProduccion
                         cantidadProducto = cantidadProducto + 1
                         costoTotalTransferencia = costoTotalTransferencia + CDec(detalles.Rows(I).Item("Cantidad")) * CDec(detalles.Rows(I).Item("CostoPromedio"))
                         cantidadTransferencia = cantidadTransferencia + CDec(detalles.Rows(I).Item("Cantidad"))
-                        costoUnitarioTransferencia = costoUnitarioTransferencia + CDec(detalles.Rows(I).Item("CostoPromedio"))
                     End If
                 Next
 
+                If cantidadTransferencia <> 0 Then costoUnitarioTransferencia = costoTotalTransferencia / cantidadTransferencia
 
                 CostoTotalTransferenciaString = Math.Round(costoTotalTransferencia, 5).ToString()
                 CostoTotalTransferenciaString = CostoTotalTransferenciaString.Replace(".", "")
