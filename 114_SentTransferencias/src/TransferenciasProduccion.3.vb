@@ -578,7 +578,7 @@ Partial Public Class TransferenciasProduccion
 
                     If CodMoneda <> CodMonedaProduccion Then
                         cotizacionProduccion = CDec(funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", CodProduccion, CodEmpresa))
-                        costoAgregarProducto = costoAgregarProducto * Cotizacion1 / cotizacionProduccion
+                        costoAgregarProducto = costoAgregarProducto * Decimal.Parse(Cotizacion1, CultureInfo.InvariantCulture) / cotizacionProduccion
                     End If
 
                     If cantidadActualProduccion > 0 Then
@@ -802,7 +802,7 @@ Partial Public Class TransferenciasProduccion
 
                 If CodMoneda <> CodMonedaProduccion Then
                     cotizacionProduccion = CDec(funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", CodProduccion, CodEmpresa))
-                    costoAgregarProducto = costoAgregarProducto * Cotizacion1 / cotizacionProduccion
+                    costoAgregarProducto = costoAgregarProducto * Decimal.Parse(Cotizacion1, CultureInfo.InvariantCulture) / cotizacionProduccion
                 End If
 
                 If cantidadActualProduccion > 0 Then
@@ -1053,7 +1053,7 @@ Partial Public Class TransferenciasProduccion
 
                     If CodMoneda <> CodMonedaProduccion Then
                         cotizacionProduccion = CDec(funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONGALLINA", "CODPRODUCCION", CodProduccion, CodEmpresa))
-                        costoTotal = costoTotal * Cotizacion1 / cotizacionProduccion
+                        costoTotal = costoTotal * Decimal.Parse(Cotizacion1, CultureInfo.InvariantCulture) / cotizacionProduccion
                     End If
                     If cantidadActualProduccion > 0 Then
                         costoTotal = costoTotal / cantidadActualProduccion
@@ -1118,7 +1118,7 @@ Partial Public Class TransferenciasProduccion
 
                     If CodMoneda <> CodMonedaProduccion Then
                         cotizacionProduccion = CDec(funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", CodProduccion, CodEmpresa))
-                        costoTotal = costoTotal * Cotizacion1 / cotizacionProduccion
+                        costoTotal = costoTotal * Decimal.Parse(Cotizacion1, CultureInfo.InvariantCulture) / cotizacionProduccion
                     End If
                     If cantidadActualProduccion > 0 Then
                         costoTotal = costoTotal / cantidadActualProduccion
@@ -1222,7 +1222,7 @@ Partial Public Class TransferenciasProduccion
                     Next
                     If CodMoneda <> CodMonedaProduccion Then
                         cotizacionProduccion = CDec(funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONGALLINA", "CODPRODUCCION", CodProduccion, CodEmpresa))
-                        costoAgregarProducto_individual = costoAgregarProducto_individual * Cotizacion1 / cotizacionProduccion
+                        costoAgregarProducto_individual = costoAgregarProducto_individual * Decimal.Parse(Cotizacion1, CultureInfo.InvariantCulture) / cotizacionProduccion
                     End If
                     If Cantidad_Pollo_Actual = 0 Then
                         costoAgregarProducto = costoAgregarProducto_individual + costo_actual_produccion / cantidadPolloActual
@@ -1317,7 +1317,7 @@ Partial Public Class TransferenciasProduccion
                     Next
                     If CodMoneda <> CodMonedaProduccion Then
                         cotizacionProduccion = CDec(funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", CodProduccion, CodEmpresa))
-                        costoAgregarProducto_individual = costoAgregarProducto_individual * Cotizacion1 / cotizacionProduccion
+                        costoAgregarProducto_individual = costoAgregarProducto_individual * Decimal.Parse(Cotizacion1, CultureInfo.InvariantCulture) / cotizacionProduccion
                     End If
                     If Cantidad_Pollo_Actual = 0 Then
                         costoAgregarProducto = costoAgregarProducto_individual + costo_actual_produccion / cantidadPolloActual
