@@ -277,8 +277,8 @@ Partial Public Class TransferenciasProduccion
             End If
 
             TextBox8.Text = SentTransferenciasProduccion.Insertar(TextBox20.Text, vpcodSucursal, TextBox1.Tag, TextBox2.Tag, _
-                                CLng(TextBox3.Tag), TextBox4.Text, Fecha1.FechaCadena, CLng(TextBox5.Tag), CType(TxtMoneda1.TxtMonedaBase, Double), _
-                                CType(TxtMoneda2.TxtMonedaBase, Double), EmpCodigo, UsuCodigo, detTransferencias, IpMaquina, TxtMoneda6.TxtMonedaBase, _
+                                CLng(TextBox3.Tag), TextBox4.Text, Fecha1.FechaCadena, CLng(TextBox5.Tag), TxtMoneda1.TxtMonedaBase, _
+                                TxtMoneda2.TxtMonedaBase, EmpCodigo, UsuCodigo, detTransferencias, IpMaquina, TxtMoneda6.TxtMonedaBase, _
                                 dtEnvase, actualizarProduccionBalanceado, actualizarProduccionProducto, actualizarProduccionDevolucion, _
                                 CODPOLLITO, CODPOLLO, TextBox9.Tag, TextBox10.Tag, iniciarProduccion,
                                 iniciarProduccionPolloProductos, ActualizarEntradaInicialPollito, actualizarProduccion,
