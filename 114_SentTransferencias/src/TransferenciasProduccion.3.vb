@@ -1174,7 +1174,10 @@ Partial Public Class TransferenciasProduccion
                     cantidadTotalProducto = CDec(funcion.Descripcion_Tabla("''), (CANTIDADCOMPRADA", "PRODUCCIONGALLINA", "CODPRODUCCION", CodProduccion, CodEmpresa))
                     Cantidad_Pollo_Actual = CDec(funcion.Descripcion_Tabla("''), (CANTIDADACTUAL", "PRODUCCIONGALLINA", "CODPRODUCCION", CodProduccion, CodEmpresa))
                     cantidadTotalTransferencia = funcion.Descripcion_Tabla_Decimal("SUM(CANTIDAD)", "PRODUCCIONGALLINADETALLE", "CODPRODUCTO = " & CODPOLLO & " AND CODAJUSTE IS NOT NULL AND CODPRODUCCION", CodProduccion)
-                    cantidadPolloActual = CDec(detalles.Rows(0).Item("Cantidad"))
+                    cantidadPolloActual = 0
+                    For I As Int32 = 0 To detalles.Rows.Count - 1
+                        cantidadPolloActual = cantidadPolloActual + CDec(detalles.Rows(I).Item("Cantidad"))
+                    Next
                     cantidadPolloActualString = Math.Round(cantidadPolloActual, 5).ToString()
                     cantidadPolloActualString = cantidadPolloActualString.Replace(".", "")
                     cantidadPolloActualString = cantidadPolloActualString.Replace(",", ".")
@@ -1274,7 +1277,10 @@ Partial Public Class TransferenciasProduccion
                     cantidadTotalProducto = CDec(funcion.Descripcion_Tabla("''), (CANTIDADCOMPRADA", "PRODUCCIONPOLLO", "CODPRODUCCION", CodProduccion, CodEmpresa))
                     Cantidad_Pollo_Actual = CDec(funcion.Descripcion_Tabla("''), (CANTIDADACTUAL", "PRODUCCIONPOLLO", "CODPRODUCCION", CodProduccion, CodEmpresa))
 
-                    cantidadPolloActual = CDec(detalles.Rows(0).Item("Cantidad"))
+                    cantidadPolloActual = 0
+                    For I As Int32 = 0 To detalles.Rows.Count - 1
+                        cantidadPolloActual = cantidadPolloActual + CDec(detalles.Rows(I).Item("Cantidad"))
+                    Next
                     cantidadPolloActualString = Math.Round(cantidadPolloActual, 5).ToString()
                     cantidadPolloActualString = cantidadPolloActualString.Replace(".", "")
                     cantidadPolloActualString = cantidadPolloActualString.Replace(",", ".")
