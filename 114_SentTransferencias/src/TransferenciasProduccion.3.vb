@@ -1260,7 +1260,7 @@ Partial Public Class TransferenciasProduccion
                         End If
 
                     Else
-                        sql = " UPDATE PRODUCCIONGALLINA SET COSTOACTUAL = COSTOACTUAL + " & CostoTotalString & " WHERE CODPRODUCCION = " & CodProduccion & vbCrLf & _
+                        sql = " UPDATE PRODUCCIONGALLINA SET COSTOACTUAL = " & CostoTotalString & " WHERE CODPRODUCCION = " & CodProduccion & vbCrLf & _
                              " UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE + " & CostoTotalString & " WHERE CODPRODUCTO = " & CodProducto & " AND CODSUCLOTE IS NULL AND CODSUCURSAL = " & SucursalDestino
                     End If
                 Else
@@ -1357,7 +1357,7 @@ Partial Public Class TransferenciasProduccion
                                   " UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE + " & CostoTotalString & " WHERE CODPRODUCTO = " & CodProducto & " AND CODSUCLOTE = " & CodLote & " AND CODSUCURSAL = " & SucursalDestino
                         End If
                     Else
-                        sql = " UPDATE PRODUCCIONPOLLO SET COSTOACTUAL = COSTOACTUAL + " & CostoTotalString & " WHERE CODPRODUCCION = " & CodProduccion & vbCrLf & _
+                        sql = " UPDATE PRODUCCIONPOLLO SET COSTOACTUAL = " & CostoTotalString & " WHERE CODPRODUCCION = " & CodProduccion & vbCrLf & _
                               " UPDATE PRODUCTOSUCURSAL SET COSTOPPALCIERRE = COSTOPPALCIERRE + " & CostoTotalString & " WHERE CODPRODUCTO = " & CodProducto & " AND CODSUCLOTE IS NULL AND CODSUCURSAL = " & SucursalDestino
                     End If
 
