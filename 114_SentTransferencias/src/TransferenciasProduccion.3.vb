@@ -1226,6 +1226,9 @@ Partial Public Class TransferenciasProduccion
                     If CodMoneda <> CodMonedaProduccion Then
                         cotizacionProduccion = CDec(funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONGALLINA", "CODPRODUCCION", CodProduccion, CodEmpresa))
                         costoAgregarProducto_individual = costoAgregarProducto_individual * Decimal.Parse(Cotizacion1, CultureInfo.InvariantCulture) / cotizacionProduccion
+                        CostoProductoActualString = Math.Round(costoAgregarProducto_individual, 5).ToString()
+                        CostoProductoActualString = CostoProductoActualString.Replace(".", "")
+                        CostoProductoActualString = CostoProductoActualString.Replace(",", ".")
                     End If
                     If Cantidad_Pollo_Actual = 0 Then
                         costoAgregarProducto = costoAgregarProducto_individual + costo_actual_produccion / cantidadPolloActual
@@ -1324,6 +1327,9 @@ Partial Public Class TransferenciasProduccion
                     If CodMoneda <> CodMonedaProduccion Then
                         cotizacionProduccion = CDec(funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", CodProduccion, CodEmpresa))
                         costoAgregarProducto_individual = costoAgregarProducto_individual * Decimal.Parse(Cotizacion1, CultureInfo.InvariantCulture) / cotizacionProduccion
+                        CostoProductoActualString = Math.Round(costoAgregarProducto_individual, 5).ToString()
+                        CostoProductoActualString = CostoProductoActualString.Replace(".", "")
+                        CostoProductoActualString = CostoProductoActualString.Replace(",", ".")
                     End If
                     If Cantidad_Pollo_Actual = 0 Then
                         costoAgregarProducto = costoAgregarProducto_individual + costo_actual_produccion / cantidadPolloActual
