@@ -129,9 +129,9 @@ Partial Public Class TransferenciasProduccion
                     COTIZACIONPRODUCCION = funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", CODPRODUCCION, codEmpresa)
                     ' Converts the accumulated cost from the transfer's currency into the batch's
                     ' as total × transfer rate ÷ batch COTIZACION1, e.g. 500 × 7000 ÷ 1 = 3500000.
-                    ' The rate string is converted using the current culture. A "NULL" rate or a
+                    ' The rate string is read as the invariant literal it is. A "NULL" rate or a
                     ' zero batch rate throws, which rolls everything back and returns False.
-                    COSTOTOTAL = CDec(COSTOTOTAL) * cotizacion1 / CDec(COTIZACIONPRODUCCION)
+                    COSTOTOTAL = CDec(COSTOTOTAL) * Decimal.Parse(cotizacion1, Globalization.CultureInfo.InvariantCulture) / CDec(COTIZACIONPRODUCCION)
 
                 End If
 
@@ -289,7 +289,7 @@ Partial Public Class TransferenciasProduccion
                 'Tomamos la cotizacion de la moneda
                 If codMoneda <> codMonedaProduccion Then
                     COTIZACIONPRODUCCION = funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONGALLINA", "CODPRODUCCION", CODPRODUCCION, codEmpresa)
-                    COSTOTOTAL = COSTOTOTAL * cotizacion1 / COTIZACIONPRODUCCION
+                    COSTOTOTAL = COSTOTOTAL * Decimal.Parse(cotizacion1, Globalization.CultureInfo.InvariantCulture) / COTIZACIONPRODUCCION
 
                 End If
 
