@@ -209,9 +209,11 @@ Partial Public Class TransferenciasProduccion
                 costoTotalCompras = funcion.Descripcion_Tabla_Decimal("SUM(CANTIDAD * COSTO)", "PRODUCCIONPOLLODETALLE", "CODPRODUCTO NOT IN (" & CODPOLLITO & "," & CODPOLLO & ") AND CODPRODUCCION", codProduccion)
                 cantidadcompras = funcion.Descripcion_Tabla("''), (CANTIDADCOMPRADA", "PRODUCCIONPOLLO", "CODPRODUCCION", codProduccion, codEmpresa)
                 cantidadActual = funcion.Descripcion_Tabla("''), (CANTIDADACTUAL", "PRODUCCIONPOLLO", "CODPRODUCCION", codProduccion, codEmpresa)
-                ' Totals use the first row's quantity only. An empty detalles throws here and the
-                ' transaction is rolled back.
-                cantidad = detalles.Rows(0)("Cantidad")
+                ' Totals use the sum of every row's quantity, as every row is inserted below.
+                cantidad = 0
+                For i As Integer = 0 To detalles.Rows.Count - 1
+                    cantidad = cantidad + CDec(detalles.Rows(i)("Cantidad"))
+                Next
                 sCantidad = Math.Round(cantidad, 5).ToString()
                 sCantidad = sCantidad.Replace(".", "")
                 sCantidad = sCantidad.Replace(",", ".")
