@@ -264,7 +264,7 @@ Partial Public Class TransferenciasProduccion
                 'si hubiera dolares primero se convierte el costo promedio pollito a la moneda de las compras de pollitos
                 If codMoneda <> CodMonedaDestino Then
                     Cotizacion1Destino = funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONPOLLO", "CODPRODUCCION", codProduccion, codEmpresa)
-                    costoPromedio = costoPromedio * cotizacion1 / Cotizacion1Destino
+                    costoPromedio = costoPromedio * Decimal.Parse(cotizacion1, Globalization.CultureInfo.InvariantCulture) / Cotizacion1Destino
                     sCostoPromedio = Math.Round(costoPromedio, 5).ToString()
                     sCostoPromedio = sCostoPromedio.Replace(".", "")
                     sCostoPromedio = sCostoPromedio.Replace(",", ".")
