@@ -115,7 +115,7 @@ Partial Public Class TransferenciasProduccion
                 ' currency it becomes, for example, 10 * 7 / 5 = 14.
                 If codMoneda <> CodMonedaGallina Then
                     CotizacionGallina = funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONGALLINA", "CODPRODUCCION", CodProdGallina, codEmpresa)
-                    CostPromNuevo = CostPromNuevo * cotizacion1 / CotizacionGallina
+                    CostPromNuevo = CostPromNuevo * Decimal.Parse(cotizacion1, Globalization.CultureInfo.InvariantCulture) / CotizacionGallina
                 End If
 
                 If CantMasAct = 0 Then
