@@ -116,6 +116,9 @@ Partial Public Class TransferenciasProduccion
                 If codMoneda <> CodMonedaGallina Then
                     CotizacionGallina = funcion.Descripcion_Tabla("''), (COTIZACION1", "PRODUCCIONGALLINA", "CODPRODUCCION", CodProdGallina, codEmpresa)
                     CostPromNuevo = CostPromNuevo * Decimal.Parse(cotizacion1, Globalization.CultureInfo.InvariantCulture) / CotizacionGallina
+                    CostoInicialStr = System.Math.Round(CostPromNuevo, 5).ToString
+                    CostoInicialStr = CostoInicialStr.Replace(".", "")
+                    CostoInicialStr = CostoInicialStr.Replace(",", ".")
                 End If
 
                 If CantMasAct = 0 Then
