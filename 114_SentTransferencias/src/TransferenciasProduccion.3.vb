@@ -838,11 +838,11 @@ Partial Public Class TransferenciasProduccion
                 sql = " DECLARE @CODPRODUCCION AS NUMERIC(9), @CODPRODUCCIONGALLINA AS NUMERIC(9), " & vbCrLf & _
                     "               @NUMPRODUCCION AS NUMERIC(9), @NUMPRODUCCIONGALLINA AS NUMERIC(9) " & vbCrLf & _
                     "       SET @CODPRODUCCION = ISNULL((SELECT MAX(CODPRODUCCION) " & vbCrLf & _
-                    "       FROM PRODUCCIONPOLLO WHERE CODEMPRESA = " & CodEmpresa & "), 0) + 1 " & vbCrLf & _
+                    "       FROM PRODUCCIONPOLLO WITH (UPDLOCK, HOLDLOCK) WHERE CODEMPRESA = " & CodEmpresa & "), 0) + 1 " & vbCrLf & _
                     "       SET @NUMPRODUCCION = ISNULL((SELECT MAX(NUMPRODUCCION) " & vbCrLf & _
                     "       FROM PRODUCCIONPOLLO WHERE CODEMPRESA = " & CodEmpresa & "), 0) + 1 " & vbCrLf & _
                     "       SET @CODPRODUCCIONGALLINA = ISNULL((SELECT MAX(CODPRODUCCION) " & vbCrLf & _
-                    "       FROM PRODUCCIONGALLINA WHERE CODEMPRESA = " & CodEmpresa & "), 0) + 1 " & vbCrLf & _
+                    "       FROM PRODUCCIONGALLINA WITH (UPDLOCK, HOLDLOCK) WHERE CODEMPRESA = " & CodEmpresa & "), 0) + 1 " & vbCrLf & _
                     "       SET @NUMPRODUCCIONGALLINA = ISNULL((SELECT MAX(NUMPRODUCCION) " & vbCrLf & _
                     "       FROM PRODUCCIONGALLINA WHERE CODEMPRESA = " & CodEmpresa & "), 0) + 1 " & vbCrLf
 
@@ -927,11 +927,11 @@ Partial Public Class TransferenciasProduccion
                 sql = " DECLARE @CODPRODUCCION AS NUMERIC(9), @CODPRODUCCIONGALLINA AS NUMERIC(9), " & vbCrLf & _
                     "               @NUMPRODUCCION AS NUMERIC(9), @NUMPRODUCCIONGALLINA AS NUMERIC(9) " & vbCrLf & _
                     "       SET @CODPRODUCCION = ISNULL((SELECT MAX(CODPRODUCCION) " & vbCrLf & _
-                    "       FROM PRODUCCIONPOLLO WHERE CODEMPRESA = " & CodEmpresa & "), 0) + 1 " & vbCrLf & _
+                    "       FROM PRODUCCIONPOLLO WITH (UPDLOCK, HOLDLOCK) WHERE CODEMPRESA = " & CodEmpresa & "), 0) + 1 " & vbCrLf & _
                     "       SET @NUMPRODUCCION = ISNULL((SELECT MAX(NUMPRODUCCION) " & vbCrLf & _
                     "       FROM PRODUCCIONPOLLO WHERE CODEMPRESA = " & CodEmpresa & "), 0) + 1 " & vbCrLf & _
                     "       SET @CODPRODUCCIONGALLINA = ISNULL((SELECT MAX(CODPRODUCCION) " & vbCrLf & _
-                    "       FROM PRODUCCIONGALLINA WHERE CODEMPRESA = " & CodEmpresa & "), 0) + 1 " & vbCrLf & _
+                    "       FROM PRODUCCIONGALLINA WITH (UPDLOCK, HOLDLOCK) WHERE CODEMPRESA = " & CodEmpresa & "), 0) + 1 " & vbCrLf & _
                     "       SET @NUMPRODUCCIONGALLINA = ISNULL((SELECT MAX(NUMPRODUCCION) " & vbCrLf & _
                     "       FROM PRODUCCIONGALLINA WHERE CODEMPRESA = " & CodEmpresa & "), 0) + 1 " & vbCrLf
 
