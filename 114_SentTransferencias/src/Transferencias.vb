@@ -65,7 +65,7 @@ Public Class Transferencias
               "@CODIGO AS NUMERIC(18)," &
               "@NUMSUCURSAL VARCHAR(155)," &
               "@NROTIMBRADO VARCHAR(155)" &
-              "SET @CODIGO = (SELECT ISNULL(MAX(CODTRANSFERENCIA), 0) + 1 FROM TRANFERENCIA) " &
+              "SET @CODIGO = (SELECT ISNULL(MAX(CODTRANSFERENCIA), 0) + 1 FROM TRANFERENCIA WITH (UPDLOCK, HOLDLOCK)) " &
               "SET @CONDICION = 10 " &
               "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & CodEmpresa & " AND D.CODSUCURSAL = " & SucursalOrigen & " AND D.IP = @P_IP AND D.CODCOMPROBANTE = " & TipoComprobante & ") " &
               "SET @NROTIMBRADO = @P_NROTIMBRADO " &
