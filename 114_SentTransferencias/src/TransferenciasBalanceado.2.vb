@@ -57,7 +57,7 @@ Partial Public Class TransferenciasBalanceado
             "@NUMEROCOMPROBANTE VARCHAR(25), " & vbCrLf & _
             "@NUMORDEN VARCHAR(25), " & vbCrLf & _
             "@CODIGO AS NUMERIC(18) " & vbCrLf & _
-            "SET @CODIGO = (SELECT ISNULL(MAX(CODTRANSFERENCIA), 0) + 1 FROM TRANFERENCIA) " & vbCrLf & _
+            "SET @CODIGO = (SELECT ISNULL(MAX(CODTRANSFERENCIA), 0) + 1 FROM TRANFERENCIA WITH (UPDLOCK, HOLDLOCK)) " & vbCrLf & _
             "SET @CONDICION = 10 " & vbCrLf & _
             "SET @NUMORDEN = @NUMORDENINICIAL /*(SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " & vbCrLf & _
             "WHERE D.CODEMPRESA = " & CodEmpresa & " " & vbCrLf & vbCrLf & _
