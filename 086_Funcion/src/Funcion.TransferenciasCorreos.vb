@@ -141,7 +141,7 @@ Partial Public Class Funcion
         Dim conn As SqlConnection = aux.Abrir()
         Dim trans As SqlTransaction = conn.BeginTransaction()
         Try
-            Dim cmd As New SqlCommand("SELECT ISNULL(MAX(CODTRANSFERENCIA), 0) + 1 FROM TRANFERENCIA", conn, trans)
+            Dim cmd As New SqlCommand("SELECT ISNULL(MAX(CODTRANSFERENCIA), 0) + 1 FROM TRANFERENCIA WITH (UPDLOCK, HOLDLOCK)", conn, trans)
             Dim codigo As Long = CLng(cmd.ExecuteScalar())
             cmd.CommandText = "INSERT INTO TRANFERENCIA (CODTRANSFERENCIA, CODEMPRESA, CODSUCURSAL, SUCURSALDESTINO, CODCOMPROBANTE, NUMTRANSFERENCIA, FECHATRANSFERENCIA, CODUSUARIO, FECGRA) " &
                 "VALUES (@CODIGO, @EMPRESA, @ORIGEN, @DESTINO, @COMPROBANTE, (SELECT ISNULL(MAX(CAST(NUMTRANSFERENCIA AS NUMERIC(18, 0))), 0) + 1 FROM TRANFERENCIA WHERE CODCOMPROBANTE = @COMPROBANTE), " &
