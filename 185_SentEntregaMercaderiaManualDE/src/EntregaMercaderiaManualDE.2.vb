@@ -201,7 +201,7 @@ Partial Public Class EntregaMercaderiaManualDE
                 CodVenta = max.MaximoMas1("CODENTREGA", "VENTASENTREGA", cnn)
                 For j As Integer = 0 To detalles.Rows.Count - 1 Step 1
 
-                    Dim Cantidad As String = detalles.Rows(i).Item("cantidad")
+                    Dim Cantidad As String = detalles.Rows(j).Item("cantidad")
                     Cantidad = Cantidad.Replace(".", "")
                     Cantidad = Cantidad.Replace(",", ".")
 
@@ -212,7 +212,7 @@ Partial Public Class EntregaMercaderiaManualDE
                         ", @CANTIDAD) "
                     cmd.CommandText = sql
                     cmd.Parameters.Clear()
-                    cmd.Parameters.AddWithValue("@CODPRODUCTO", detalles.Rows(i).Item("Codproducto"))
+                    cmd.Parameters.AddWithValue("@CODPRODUCTO", detalles.Rows(j).Item("Codproducto"))
                     cmd.Parameters.AddWithValue("@CANTIDAD", Cantidad)
                     cmd.ExecuteNonQuery()
                 Next
@@ -220,23 +220,24 @@ Partial Public Class EntregaMercaderiaManualDE
             Else
                 For j As Integer = 0 To detalles.Rows.Count - 1 Step 1
 
-                    Dim Cantidad As String = detalles.Rows(i).Item("CantidadEntregada")
+                    Dim Cantidad As String = detalles.Rows(j).Item("CantidadEntregada")
                     Cantidad = Cantidad.Replace(".", "")
                     Cantidad = Cantidad.Replace(",", ".")
 
                     sql = ""
                     sql = "UPDATE VENTASENTREGA SET CANTIDAD = @CANTIDAD" &
-                    " WHERE CODVENTA = " & CodigoVenta &
+                    " WHERE CODENTREGA = " & CodVenta &
                      " AND CODPRODUCTO = @CODPRODUCTO"
                     cmd.CommandText = sql
                     cmd.Parameters.Clear()
                     cmd.Parameters.AddWithValue("@CANTIDAD", Cantidad)
-                    cmd.Parameters.AddWithValue("@CODPRODUCTO", detalles.Rows(i).Item("Codproducto"))
+                    cmd.Parameters.AddWithValue("@CODPRODUCTO", detalles.Rows(j).Item("Codproducto"))
                     cmd.ExecuteNonQuery()
                 Next
             End If
 
             tran.Commit()
+            ser.Cerrar(cnn)
             Return True
         Next
 
