@@ -832,12 +832,12 @@ Public Class OrdenPreparacion
                 entrega = max.MaximoMas1("CODENTREGA", "VENTASENTREGA", cnn)
                 fila2 = 0
                 While fila2 <= detalles.Rows.Count - 1
-                    Cantidad = detalles.Rows(fila1).Item("cantidad")
+                    Cantidad = detalles.Rows(fila2).Item("cantidad")
                     Cantidad = Cantidad.Replace(".", "")
                     Cantidad = Cantidad.Replace(",", ".")
                     sql = ""
                     sql = "INSERT INTO VENTASENTREGAS (CODPRODUCTO, CODENTREGA, CANTIDAD) " & _
-                                                "VALUES (" & detalles.Rows(fila1).Item("Codproducto") & ", " & entrega & ", " & "" & Cantidad & ") "
+                                                "VALUES (" & detalles.Rows(fila2).Item("Codproducto") & ", " & entrega & ", " & "" & Cantidad & ") "
                     cmd.CommandText = (sql)
                     cmd.ExecuteNonQuery()
                     fila2 = fila2 + 1
@@ -845,19 +845,20 @@ Public Class OrdenPreparacion
             Else
                 fila3 = 0
                 While fila3 <= detalles.Rows.Count - 1
-                    entregada = detalles.Rows(fila1).Item("CantidadEntregada")
+                    entregada = detalles.Rows(fila3).Item("CantidadEntregada")
                     entregada = entregada.Replace(".", "")
                     entregada = entregada.Replace(",", ".")
 
                     sql = ""
                     sql = "UPDATE VENTASENTREGA SET CANTIDAD = " & entregada & " WHERE CODVENTA = " & codventa & _
-                                                                             " AND CODPRODUCTO = " & detalles.Rows(fila1).Item("Codproducto") & ""
+                                                                             " AND CODPRODUCTO = " & detalles.Rows(fila3).Item("Codproducto") & ""
                     cmd.CommandText = (sql)
                     cmd.ExecuteNonQuery()
                     fila3 = fila3 + 1
                 End While
             End If
             myTrans.Commit()
+            ser.Cerrar(cnn)
             Agregar = True
             Exit While
         End While
