@@ -179,7 +179,7 @@ Public Class PrecioCantidad
                         porcentajeNuevo = porcentajeNuevo.Replace(".", "")
                         porcentajeNuevo = porcentajeNuevo.Replace(",", ".")
 
-                        nuevoPrecioVenta = CStr(Math.Round(CDec(nuevoPrecioVentaNivel2) + ((CDec(nuevoPrecioVentaNivel2) * CDec(porcentajeNuevo)) / 100), 5))
+                        nuevoPrecioVenta = CStr(Math.Round(CDec(nuevoPrecioVentaNivel2) + ((CDec(nuevoPrecioVentaNivel2) * Decimal.Parse(porcentajeNuevo, NumberStyles.Float, CultureInfo.InvariantCulture)) / 100), 5))
                         nuevoPrecioVenta = nuevoPrecioVenta.Replace(".", "")
                         nuevoPrecioVenta = nuevoPrecioVenta.Replace(",", ".")
 
@@ -498,7 +498,7 @@ Public Class PrecioCantidad
                         porcentajeNuevo = porcentajeNuevo.Replace(".", "")
                         porcentajeNuevo = porcentajeNuevo.Replace(",", ".")
 
-                        nuevoPrecioVenta = CStr(Math.Round(CDec(nuevoPrecioVentaNivel2) + ((CDec(nuevoPrecioVentaNivel2) * CDec(porcentajeNuevo)) / 100), 5))
+                        nuevoPrecioVenta = CStr(Math.Round(CDec(nuevoPrecioVentaNivel2) + ((CDec(nuevoPrecioVentaNivel2) * Decimal.Parse(porcentajeNuevo, NumberStyles.Float, CultureInfo.InvariantCulture)) / 100), 5))
                         nuevoPrecioVenta = nuevoPrecioVenta.Replace(".", "")
                         nuevoPrecioVenta = nuevoPrecioVenta.Replace(",", ".")
 
