@@ -138,7 +138,7 @@ Public Class sentMantenimientoPrecio
 "(CODPRODUCTO, CODSUCURSAL, CODLISTA, CODTIPOCLIENTE,  " &
 "CODMONEDA,CODEMPRESA, PRECIOVENTA,CODPRIORIDAD,CODLISTABASE,PORCENTAJE,REDONDEO, " &
 " CODUSUARIO, FECGRA,ESTADO) " & vbCrLf &
-" VALUES(" & CodProducto & ", " & Codigo_Sucursal & " ," & dtLista.Rows(i).Item("CODLISTA") & ", 1, " & dtLista.Rows(i).Item("CODMONEDA") & ", " & " " & Codigo_Empresa & ", " & nvoprecio & ",  " & CodPrioridad & ", " & CodLista & ", " & nvoporcentaje & ", " & " " & dtLista.Rows(i).Item("REDONDEO") & ", " & Codigo_Usuario & ", GETDATE(), 0 )" & vbCrLf
+" VALUES(" & CodProducto & ", " & Codigo_Sucursal & " ," & dtLista.Rows(i).Item("CODLISTA") & ", 1, " & CodMoneda & ", " & " " & Codigo_Empresa & ", " & nvoprecio & ",  " & CodPrioridad & ", " & CodLista & ", " & nvoporcentaje & ", " & " " & dtLista.Rows(i).Item("REDONDEO") & ", " & Codigo_Usuario & ", GETDATE(), 0 )" & vbCrLf
 
                 End If
 
@@ -179,7 +179,7 @@ Public Class sentMantenimientoPrecio
 "(CODPRODUCTO, CODSUCURSAL, CODLISTA, CODTIPOCLIENTE,  " &
 "CODMONEDA,CODEMPRESA, PRECIOVENTA,CODPRIORIDAD,CODLISTABASE,PORCENTAJE,REDONDEO, " &
 " CODUSUARIO, FECGRA,ESTADO) " & vbCrLf &
-" VALUES(" & CodProducto & "," & Codigo_Sucursal & "," & dtBase.Rows(y).Item("CODLISTA") & "," & " 1, " & dtBase.Rows(y).Item("CODMONEDA") & ", " &
+" VALUES(" & CodProducto & "," & Codigo_Sucursal & "," & dtBase.Rows(y).Item("CODLISTA") & "," & " 1, " & CodMoneda & ", " &
  " " & Codigo_Empresa & ", " & nvoprecio & ",  " & CodPrioridad & ", " & dtLista.Rows(i).Item("CODLISTA") & ", " & nvoporcentaje & ", " & " " & dtBase.Rows(y).Item("REDONDEO") & ", " & Codigo_Usuario & ", GETDATE(), 0 )" & vbCrLf
                         End If
                     Next
@@ -371,7 +371,7 @@ Public Class sentMantenimientoPrecio
 "(CODPRODUCTO, CODSUCURSAL, CODLISTA, CODTIPOCLIENTE,  " &
 "CODMONEDA,CODEMPRESA, PRECIOVENTA,CODPRIORIDAD,CODLISTABASE,PORCENTAJE,REDONDEO, " &
 " CODUSUARIO, FECGRA,ESTADO) " & vbCrLf &
-" VALUES(" & CodProducto & "," & Codigo_Sucursal & "," & dtLista.Rows(i).Item("CODLISTA") & ", 1, " & dtLista.Rows(i).Item("CODMONEDA") & ", " & " " & Codigo_Empresa & ", " & nvoprecio & ",  " & CodPrioridad & ", " & CodLista & ", " & nvoporcentaje & ", " & " " & _redondeo & ", " & Codigo_Usuario & ", GETDATE(), 0 )" & vbCrLf
+" VALUES(" & CodProducto & "," & Codigo_Sucursal & "," & dtLista.Rows(i).Item("CODLISTA") & ", 1, " & CodMoneda & ", " & " " & Codigo_Empresa & ", " & nvoprecio & ",  " & CodPrioridad & ", " & CodLista & ", " & nvoporcentaje & ", " & " " & _redondeo & ", " & Codigo_Usuario & ", GETDATE(), 0 )" & vbCrLf
 
                 End If
 
@@ -410,7 +410,7 @@ Public Class sentMantenimientoPrecio
 "(CODPRODUCTO, CODSUCURSAL, CODLISTA, CODTIPOCLIENTE,  " &
 "CODMONEDA,CODEMPRESA, PRECIOVENTA,CODPRIORIDAD,CODLISTABASE,PORCENTAJE,REDONDEO, " &
 " CODUSUARIO, FECGRA,ESTADO) " & vbCrLf &
-" VALUES(" & CodProducto & ", " & Codigo_Sucursal & " ," & dtBase.Rows(y).Item("CODLISTA") & ", 1, " & dtBase.Rows(y).Item("CODMONEDA") & ", " & " " & Codigo_Empresa & ", " & nvoprecio & ",  " & CodPrioridad & ", " & dtLista.Rows(i).Item("CODLISTA") & ", " & nvoporcentaje & ", " & " " & _redondeo & ", " & Codigo_Usuario & ", GETDATE(), 0 )" & vbCrLf
+" VALUES(" & CodProducto & ", " & Codigo_Sucursal & " ," & dtBase.Rows(y).Item("CODLISTA") & ", 1, " & CodMoneda & ", " & " " & Codigo_Empresa & ", " & nvoprecio & ",  " & CodPrioridad & ", " & dtLista.Rows(i).Item("CODLISTA") & ", " & nvoporcentaje & ", " & " " & _redondeo & ", " & Codigo_Usuario & ", GETDATE(), 0 )" & vbCrLf
                         End If
                     Next
 
@@ -803,7 +803,7 @@ Public Class sentMantenimientoPrecio
 "(CODPRODUCTO, CODSUCURSAL, CODLISTA, CODTIPOCLIENTE,  " &
 "CODMONEDA,CODEMPRESA, PRECIOVENTA,CODPRIORIDAD,CODLISTABASE,PORCENTAJE,REDONDEO, " &
 " CODUSUARIO, FECGRA,ESTADO) " & vbCrLf &
-" VALUES(" & CodProducto & ", " & Codigo_Sucursal & " ," & dtLista.Rows(i).Item("CODLISTA") & ", 1, " & dtLista.Rows(i).Item("CODMONEDA") & ", " & " " & Codigo_Empresa & ", " & nvoprecio & ",  " & CodPrioridad & ", " & CodLista & ", " & nvoporcentaje & ", " & " " & dtLista.Rows(i).Item("REDONDEO") & ", " & Codigo_Usuario & ", GETDATE(), 0 )" & vbCrLf
+" VALUES(" & CodProducto & ", " & Codigo_Sucursal & " ," & dtLista.Rows(i).Item("CODLISTA") & ", 1, " & CodMoneda & ", " & " " & Codigo_Empresa & ", " & nvoprecio & ",  " & CodPrioridad & ", " & CodLista & ", " & nvoporcentaje & ", " & " " & dtLista.Rows(i).Item("REDONDEO") & ", " & Codigo_Usuario & ", GETDATE(), 0 )" & vbCrLf
 
                 End If
 
@@ -841,7 +841,7 @@ Public Class sentMantenimientoPrecio
 "(CODPRODUCTO, CODSUCURSAL, CODLISTA, CODTIPOCLIENTE,  " &
 "CODMONEDA,CODEMPRESA, PRECIOVENTA,CODPRIORIDAD,CODLISTABASE,PORCENTAJE,REDONDEO, " &
 " CODUSUARIO, FECGRA,ESTADO) " & vbCrLf &
-" VALUES(" & CodProducto & "," & Codigo_Sucursal & "," & dtBase.Rows(y).Item("CODLISTA") & "," & " 1, " & dtBase.Rows(y).Item("CODMONEDA") & ", " &
+" VALUES(" & CodProducto & "," & Codigo_Sucursal & "," & dtBase.Rows(y).Item("CODLISTA") & "," & " 1, " & CodMoneda & ", " &
  " " & Codigo_Empresa & ", " & nvoprecio & ",  " & CodPrioridad & ", " & dtLista.Rows(i).Item("CODLISTA") & ", " & nvoporcentaje & ", " & " " & dtBase.Rows(y).Item("REDONDEO") & ", " & Codigo_Usuario & ", GETDATE(), 0 )" & vbCrLf
                         End If
                     Next
@@ -939,7 +939,7 @@ Public Class sentMantenimientoPrecio
 "(CODPRODUCTO, CODSUCURSAL, CODLISTA, CODTIPOCLIENTE,  " &
 "CODMONEDA,CODEMPRESA, PRECIOVENTA,CODPRIORIDAD,CODLISTABASE,PORCENTAJE,REDONDEO, " &
 " CODUSUARIO, FECGRA,ESTADO) " & vbCrLf &
-" VALUES(" & CodProducto & "," & Codigo_Sucursal & "," & dtLista.Rows(i).Item("CODLISTA") & ", " & CODTIPOCLIENTE & " , " & dtLista.Rows(i).Item("CODMONEDA") & ", " & " " & Codigo_Empresa & ", " & nvoprecio & ",  " & CodPrioridad & ", " & CodLista & ", " & nvoporcentaje & ", " & " " & _redondeo & ", " & Codigo_Usuario & ", GETDATE(), 0 )" & vbCrLf
+" VALUES(" & CodProducto & "," & Codigo_Sucursal & "," & dtLista.Rows(i).Item("CODLISTA") & ", " & CODTIPOCLIENTE & " , " & CodMoneda & ", " & " " & Codigo_Empresa & ", " & nvoprecio & ",  " & CodPrioridad & ", " & CodLista & ", " & nvoporcentaje & ", " & " " & _redondeo & ", " & Codigo_Usuario & ", GETDATE(), 0 )" & vbCrLf
 
                 End If
 
@@ -977,7 +977,7 @@ Public Class sentMantenimientoPrecio
 "(CODPRODUCTO, CODSUCURSAL, CODLISTA, CODTIPOCLIENTE,  " &
 "CODMONEDA,CODEMPRESA, PRECIOVENTA,CODPRIORIDAD,CODLISTABASE,PORCENTAJE,REDONDEO, " &
 " CODUSUARIO, FECGRA,ESTADO) " & vbCrLf &
-" VALUES(" & CodProducto & ", " & Codigo_Sucursal & " ," & dtBase.Rows(y).Item("CODLISTA") & ", " & CODTIPOCLIENTE & ", " & dtBase.Rows(y).Item("CODMONEDA") & ", " & " " & Codigo_Empresa & ", " & nvoprecio & ",  " & CodPrioridad & ", " & dtLista.Rows(i).Item("CODLISTA") & ", " & nvoporcentaje & ", " & " " & _redondeo & ", " & Codigo_Usuario & ", GETDATE(), 0 )" & vbCrLf
+" VALUES(" & CodProducto & ", " & Codigo_Sucursal & " ," & dtBase.Rows(y).Item("CODLISTA") & ", " & CODTIPOCLIENTE & ", " & CodMoneda & ", " & " " & Codigo_Empresa & ", " & nvoprecio & ",  " & CodPrioridad & ", " & dtLista.Rows(i).Item("CODLISTA") & ", " & nvoporcentaje & ", " & " " & _redondeo & ", " & Codigo_Usuario & ", GETDATE(), 0 )" & vbCrLf
                         End If
                     Next
 
