@@ -140,7 +140,7 @@ Public Class PrecioCantidad
                         " CODMONEDA,CODEMPRESA, PRECIOVENTA, PRECIOVENTACAJA, CANTIDAD,PORCENTAJE, " & _
                         " CODUSUARIO, FECGRA) " & vbCrLf & _
                         " VALUES(" & CodProducto & ",1," & dtNivel1.Rows(f).Item("CODLISTA") & ", " & _
-                        dtNivel1.Rows(f).Item("CODMONEDA") & ",  " & Codigo_Empresa & ", " & _
+                        CodMoneda & ",  " & Codigo_Empresa & ", " & _
                         nuevoPrecioText & ", " & nuevoPrecioVenta & ", " & cantidad_ & ", " & porcentajeNuevo & ",  " & Codigo_Usuario & ", GETDATE())" & vbCrLf
                 End If
 
@@ -192,7 +192,7 @@ Public Class PrecioCantidad
                                 " CODMONEDA,CODEMPRESA, PRECIOVENTA, PRECIOVENTACAJA, CANTIDAD,PORCENTAJE, " & _
                                 " CODUSUARIO, FECGRA) " & vbCrLf & _
                                 " VALUES(" & CodProducto & ",1," & dtNivel2.Rows(g).Item("CODLISTA") & ", " & _
-                                dtNivel2.Rows(g).Item("CODMONEDA") & ",  " & Codigo_Empresa & ", " & _
+                                CodMoneda & ",  " & Codigo_Empresa & ", " & _
                                 nuevoPrecioText & ", " & nuevoPrecioVenta & ", " & cantidad_ & ", " & porcentajeNuevo & ",  " & Codigo_Usuario & ", GETDATE())" & vbCrLf
                         End If
                     Next
@@ -461,7 +461,7 @@ Public Class PrecioCantidad
                         " CODMONEDA,CODEMPRESA, PRECIOVENTA, PRECIOVENTACAJA,CODPRIORIDAD,CODLISTABASE,PORCENTAJE,REDONDEO, " & _
                         " CODUSUARIO, FECGRA,ESTADO) " & vbCrLf & _
                         " VALUES(" & CodProducto & "," & Codigo_Sucursal & "," & dtNivel1.Rows(f).Item("CODLISTA") & ", 1, " & _
-                        dtNivel1.Rows(f).Item("CODMONEDA") & ",  " & Codigo_Empresa & ", " & _
+                        CodMoneda & ",  " & Codigo_Empresa & ", " & _
                         nuevoPrecioText & ", " & nuevoPrecioVenta & ",  " & _
                         CodPrioridad & ", " & CodLista & ", " & porcentajeNuevo & ",  " & _
                         dtNivel1.Rows(f).Item("REDONDEO") & ", " & Codigo_Usuario & ", GETDATE(), 0 )" & vbCrLf
@@ -511,7 +511,7 @@ Public Class PrecioCantidad
                                 " CODMONEDA,CODEMPRESA, PRECIOVENTA, PRECIOVENTACAJA,CODPRIORIDAD,CODLISTABASE,PORCENTAJE,REDONDEO, " & _
                                 " CODUSUARIO, FECGRA,ESTADO) " & vbCrLf & _
                                 " VALUES(" & CodProducto & "," & Codigo_Sucursal & "," & dtNivel2.Rows(g).Item("CODLISTA") & ", 1, " & _
-                                dtNivel2.Rows(g).Item("CODMONEDA") & ",  " & Codigo_Empresa & ", " & _
+                                CodMoneda & ",  " & Codigo_Empresa & ", " & _
                                 nuevoPrecioText & ", " & nuevoPrecioVenta & ",  " & _
                                 CodPrioridad & ", " & dtNivel1.Rows(f).Item("CODLISTA") & ", " & porcentajeNuevo & ",  " & _
                                 dtNivel2.Rows(g).Item("REDONDEO") & ", " & Codigo_Usuario & ", GETDATE(), 0 )" & vbCrLf
