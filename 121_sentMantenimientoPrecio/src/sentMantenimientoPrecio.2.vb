@@ -143,7 +143,7 @@ Public Class sentMantenimientoPrecio
                             sql += "UPDATE PRECIO SET PRECIOVENTA = " & PrecioVentaSQL & ",  ESTADO= 0, CODPRIORIDAD = " & CodPrioridad & ", CODTIPOCLIENTE = 1,  CODLISTABASE = " & dtCodLista.Rows(i)("CODLISTA") & ", PORCENTAJE = " & porcentaje1 & ", " & " REDONDEO = " & dtCodlistaDependientes.Rows(g)("REDONDEO") & " " & " WHERE CODEMPRESA = " & Codigo_Empresa & " AND CODSUCURSAL =  " & Codigo_Sucursal & " AND CODPRODUCTO = " & CodProducto & " AND CODLISTA = " & dtCodlistaDependientes.Rows(g)("CODLISTA") & " " & " AND CODMONEDA = " & CodMoneda & " " & vbCrLf
                         Else
                             sql += "INSERT INTO PRECIO(CODPRODUCTO, CODSUCURSAL, CODLISTA, CODTIPOCLIENTE,  CODMONEDA,CODEMPRESA, PRECIOVENTA,CODPRIORIDAD,CODLISTABASE,PORCENTAJE,REDONDEO,  CODUSUARIO, FECGRA,ESTADO) " _
-                                & vbCrLf & " VALUES(" & CodProducto & "," & Codigo_Sucursal & "," & dtCodlistaDependientes.Rows(g)("CODLISTA") & ", 1, " & dtCodlistaDependientes.Rows(g)("CODMONEDA") & ", " & " " & Codigo_Empresa & ", " & PrecioVentaSQL & ",  " & CodPrioridad & ", " & dtCodLista.Rows(i)("CODLISTA") & ", " & porcentaje1 & ", " & " " & dtCodlistaDependientes.Rows(g)("REDONDEO") & ", " & Codigo_Usuario & ", GETDATE(), 0 )" _
+                                & vbCrLf & " VALUES(" & CodProducto & "," & Codigo_Sucursal & "," & dtCodlistaDependientes.Rows(g)("CODLISTA") & ", 1, " & CodMoneda & ", " & " " & Codigo_Empresa & ", " & PrecioVentaSQL & ",  " & CodPrioridad & ", " & dtCodLista.Rows(i)("CODLISTA") & ", " & porcentaje1 & ", " & " " & dtCodlistaDependientes.Rows(g)("REDONDEO") & ", " & Codigo_Usuario & ", GETDATE(), 0 )" _
                                  & vbCrLf
                         End If
                     Next
@@ -303,7 +303,7 @@ Public Class sentMantenimientoPrecio
                     sql += "UPDATE PRECIO SET PRECIOVENTA = " & PrecioVentaSQL & ",  ESTADO= 0, CODPRIORIDAD = " & CodPrioridad & ", CODTIPOCLIENTE = 1,  CODLISTABASE = " & CodLista & ", PORCENTAJE = " & porcentaje1 & ",  REDONDEO = " & redondeo1 & "  WHERE CODEMPRESA = " & Codigo_Empresa & " AND CODSUCURSAL =  " & Codigo_Sucursal & " AND CODPRODUCTO = " & CodProducto & " AND CODLISTA = " & dtCodLista.Rows(i)("CODLISTA") & " " & " AND CODMONEDA = " & CodMoneda & " " & vbCrLf
                 Else
                     sql += "INSERT INTO PRECIO(CODPRODUCTO, CODSUCURSAL, CODLISTA, CODTIPOCLIENTE,  CODMONEDA,CODEMPRESA, PRECIOVENTA,CODPRIORIDAD,CODLISTABASE,PORCENTAJE,REDONDEO,  CODUSUARIO, FECGRA,ESTADO) " _
-                    & vbCrLf & " VALUES(" & CodProducto & "," & Codigo_Sucursal & "," & dtCodLista.Rows(i)("CODLISTA") & ", 1, " & dtCodLista.Rows(i)("CODMONEDA") & ", " & " " & Codigo_Empresa & ", " & PrecioVentaSQL & ",  " & CodPrioridad & ", " & CodLista & ", " & porcentaje1 & ", " & " " & redondeo1 & ", " & Codigo_Usuario & ", GETDATE(), 0 )" _
+                    & vbCrLf & " VALUES(" & CodProducto & "," & Codigo_Sucursal & "," & dtCodLista.Rows(i)("CODLISTA") & ", 1, " & CodMoneda & ", " & " " & Codigo_Empresa & ", " & PrecioVentaSQL & ",  " & CodPrioridad & ", " & CodLista & ", " & porcentaje1 & ", " & " " & redondeo1 & ", " & Codigo_Usuario & ", GETDATE(), 0 )" _
                      & vbCrLf
                 End If
                 dtCodlistaDependientes = RetornaCodListaDependientes(dtCodLista.Rows(i)("CODLISTA"), Codigo_Empresa)
@@ -329,7 +329,7 @@ Public Class sentMantenimientoPrecio
                             sql += "UPDATE PRECIO SET PRECIOVENTA = " & PrecioVentaSQL & ",  ESTADO= 0, CODPRIORIDAD = " & CodPrioridad & ", CODTIPOCLIENTE = 1,  CODLISTABASE = " & dtCodLista.Rows(i)("CODLISTA") & ", PORCENTAJE = " & porcentaje1 & ", " & " REDONDEO = " & redondeo1 & " " & " WHERE CODEMPRESA = " & Codigo_Empresa & " AND CODSUCURSAL =  " & Codigo_Sucursal & " AND CODPRODUCTO = " & CodProducto & " AND CODLISTA = " & dtCodlistaDependientes.Rows(g)("CODLISTA") & " " & " AND CODMONEDA = " & CodMoneda & " " & vbCrLf
                         Else
                             sql += "INSERT INTO PRECIO(CODPRODUCTO, CODSUCURSAL, CODLISTA, CODTIPOCLIENTE,  CODMONEDA,CODEMPRESA, PRECIOVENTA,CODPRIORIDAD,CODLISTABASE,PORCENTAJE,REDONDEO,  CODUSUARIO, FECGRA,ESTADO) " _
-                                & vbCrLf & " VALUES(" & CodProducto & ", " & Codigo_Sucursal & " ," & dtCodlistaDependientes.Rows(g)("CODLISTA") & ", 1, " & dtCodlistaDependientes.Rows(g)("CODMONEDA") & ", " & " " & Codigo_Empresa & ", " & PrecioVentaSQL & ",  " & CodPrioridad & ", " & dtCodLista.Rows(i)("CODLISTA") & ", " & porcentaje1 & ", " & " " & redondeo1 & ", " & Codigo_Usuario & ", GETDATE(), 0 )" _
+                                & vbCrLf & " VALUES(" & CodProducto & ", " & Codigo_Sucursal & " ," & dtCodlistaDependientes.Rows(g)("CODLISTA") & ", 1, " & CodMoneda & ", " & " " & Codigo_Empresa & ", " & PrecioVentaSQL & ",  " & CodPrioridad & ", " & dtCodLista.Rows(i)("CODLISTA") & ", " & porcentaje1 & ", " & " " & redondeo1 & ", " & Codigo_Usuario & ", GETDATE(), 0 )" _
                                  & vbCrLf
                         End If
                     Next
@@ -765,7 +765,7 @@ Public Class sentMantenimientoPrecio
                     sql += "UPDATE PRECIO SET PRECIOVENTA = " & PrecioVentaSQL & ",  ESTADO= 0, CODPRIORIDAD = " & CodPrioridad & ", CODTIPOCLIENTE = " & CODTIPOCLIENTE & ",  CODLISTABASE = " & CodLista & ", PORCENTAJE = " & porcentaje1 & ",  REDONDEO = " & redondeo1 & "  WHERE CODEMPRESA = " & Codigo_Empresa & " AND CODSUCURSAL =  " & Codigo_Sucursal & " AND CODPRODUCTO = " & CodProducto & " AND CODLISTA = " & dtCodLista.Rows(i)("CODLISTA") & " " & " AND CODMONEDA = " & CodMoneda & " AND CODTIPOCLIENTE = " & CODTIPOCLIENTE & " " & vbCrLf
                 Else
                     sql += "INSERT INTO PRECIO(CODPRODUCTO, CODSUCURSAL, CODLISTA, CODTIPOCLIENTE,  CODMONEDA,CODEMPRESA, PRECIOVENTA,CODPRIORIDAD,CODLISTABASE,PORCENTAJE,REDONDEO,  CODUSUARIO, FECGRA,ESTADO) " _
-                    & vbCrLf & " VALUES(" & CodProducto & "," & Codigo_Sucursal & "," & dtCodLista.Rows(i)("CODLISTA") & ", " & CODTIPOCLIENTE & " , " & dtCodLista.Rows(i)("CODMONEDA") & ", " & " " & Codigo_Empresa & ", " & PrecioVentaSQL & ",  " & CodPrioridad & ", " & CodLista & ", " & porcentaje1 & ", " & " " & redondeo1 & ", " & Codigo_Usuario & ", GETDATE(), 0 )" _
+                    & vbCrLf & " VALUES(" & CodProducto & "," & Codigo_Sucursal & "," & dtCodLista.Rows(i)("CODLISTA") & ", " & CODTIPOCLIENTE & " , " & CodMoneda & ", " & " " & Codigo_Empresa & ", " & PrecioVentaSQL & ",  " & CodPrioridad & ", " & CodLista & ", " & porcentaje1 & ", " & " " & redondeo1 & ", " & Codigo_Usuario & ", GETDATE(), 0 )" _
                      & vbCrLf
                 End If
                 dtCodlistaDependientes = RetornaCodListaDependientes(dtCodLista.Rows(i)("CODLISTA"), Codigo_Empresa)
@@ -791,7 +791,7 @@ Public Class sentMantenimientoPrecio
                             sql += "UPDATE PRECIO SET PRECIOVENTA = " & PrecioVentaSQL & ",  ESTADO= 0, CODPRIORIDAD = " & CodPrioridad & ", CODTIPOCLIENTE = " & CODTIPOCLIENTE & ",  CODLISTABASE = " & dtCodLista.Rows(i)("CODLISTA") & ", PORCENTAJE = " & porcentaje1 & ", " & " REDONDEO = " & redondeo1 & " " & " WHERE CODEMPRESA = " & Codigo_Empresa & " AND CODSUCURSAL =  " & Codigo_Sucursal & " AND CODPRODUCTO = " & CodProducto & " AND CODLISTA = " & dtCodlistaDependientes.Rows(g)("CODLISTA") & " " & " AND CODMONEDA = " & CodMoneda & " " & vbCrLf
                         Else
                             sql += "INSERT INTO PRECIO(CODPRODUCTO, CODSUCURSAL, CODLISTA, CODTIPOCLIENTE,  CODMONEDA,CODEMPRESA, PRECIOVENTA,CODPRIORIDAD,CODLISTABASE,PORCENTAJE,REDONDEO,  CODUSUARIO, FECGRA,ESTADO) " _
-                                & vbCrLf & " VALUES(" & CodProducto & ", " & Codigo_Sucursal & " ," & dtCodlistaDependientes.Rows(g)("CODLISTA") & ", " & CODTIPOCLIENTE & ", " & dtCodlistaDependientes.Rows(g)("CODMONEDA") & ", " & " " & Codigo_Empresa & ", " & PrecioVentaSQL & ",  " & CodPrioridad & ", " & dtCodLista.Rows(i)("CODLISTA") & ", " & porcentaje1 & ", " & " " & redondeo1 & ", " & Codigo_Usuario & ", GETDATE(), 0 )" _
+                                & vbCrLf & " VALUES(" & CodProducto & ", " & Codigo_Sucursal & " ," & dtCodlistaDependientes.Rows(g)("CODLISTA") & ", " & CODTIPOCLIENTE & ", " & CodMoneda & ", " & " " & Codigo_Empresa & ", " & PrecioVentaSQL & ",  " & CodPrioridad & ", " & dtCodLista.Rows(i)("CODLISTA") & ", " & porcentaje1 & ", " & " " & redondeo1 & ", " & Codigo_Usuario & ", GETDATE(), 0 )" _
                                  & vbCrLf
                         End If
                     Next
