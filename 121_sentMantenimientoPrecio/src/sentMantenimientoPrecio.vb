@@ -564,10 +564,10 @@ Public Class sentMantenimientoPrecio
 
             Finally
                 dr.Close()
-                ser.Cerrar(sqlc)
             End Try
         Finally
             cmd.Parameters.Clear()
+            ser.Cerrar(sqlc)
         End Try
 
     End Function
@@ -721,10 +721,10 @@ Public Class sentMantenimientoPrecio
 
             Finally
                 dr.Close()
-                ser.Cerrar(sqlc)
             End Try
         Finally
             cmd.Parameters.Clear()
+            ser.Cerrar(sqlc)
         End Try
 
     End Function
