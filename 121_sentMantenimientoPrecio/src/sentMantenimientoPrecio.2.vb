@@ -475,6 +475,7 @@ Public Class sentMantenimientoPrecio
                 ser.Cerrar(sqlc)
             End Try
         Finally
+            If sqlc.State <> ConnectionState.Closed Then ser.Cerrar(sqlc)
         End Try
     End Function
     ''' <summary>
@@ -639,6 +640,7 @@ Public Class sentMantenimientoPrecio
                 ser.Cerrar(sqlc)
             End Try
         Finally
+            If sqlc.State <> ConnectionState.Closed Then ser.Cerrar(sqlc)
         End Try
     End Function
 
