@@ -101,8 +101,7 @@ Public Class sentMantenimientoProductos
     End Function
     Public Function DsRecorrerCodigo(ByVal Codigo_Empresa As Long) As DataTable
         ' dtCodigo is the same instance on every call. A table returned earlier is emptied and
-        ' refilled here. If the query fails, the error is swallowed and the table comes back
-        ' empty.
+        ' refilled here. If the query fails, the error is shown and the table comes back empty.
         dtCodigo.Rows.Clear()
         ser.Abrir(sqlc)
         sql = ""
@@ -113,6 +112,7 @@ Public Class sentMantenimientoProductos
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCodigo)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
