@@ -1190,6 +1190,8 @@ Partial Public Class MantenimientoListaVendedorComision
                         HabilitarBotones()
                     Catch ex As Exception
 
+                    Finally
+                        dr.Close()
                     End Try
                 End If
             End If
