@@ -149,7 +149,7 @@ Public Class Produccion
                       "           END " + vbCrLf + _
                       "       ELSE " + vbCrLf + _
                       "           BEGIN " + vbCrLf + _
-                      "               SET @CODPRODUCCION = (SELECT ISNULL(MAX(CODPRODUCCION), 0) + 1 FROM PRODUCCION WHERE CODEMPRESA = " + codEmpresa.ToString + ") " + vbCrLf + _
+                      "               SET @CODPRODUCCION = (SELECT ISNULL(MAX(CODPRODUCCION), 0) + 1 FROM PRODUCCION WITH (UPDLOCK, HOLDLOCK) WHERE CODEMPRESA = " + codEmpresa.ToString + ") " + vbCrLf + _
                       "               INSERT INTO PRODUCCION(CODPRODUCCION, FECHA, CODUSUARIO, CODEMPRESA, FECGRA) " + vbCrLf + _
                       "               VALUES(@CODPRODUCCION, '" + CType(dtProduccion.Rows(i)("FECHA"), String) + "', " + codUsuario.ToString + ", " + codEmpresa.ToString + ", GETDATE()) " + vbCrLf + _
                       vbCrLf + _
@@ -369,7 +369,7 @@ Public Class Produccion
         sql = ""
         ' Order codes are MAX+1 across all companies. NUMEROOP repeats the same value.
         sql = " DECLARE @CODIGO AS NUMERIC(18) " + vbCrLf + _
-              "       SET @CODIGO = (SELECT ISNULL(MAX(CODORDENPRODUCCION), 0) + 1 FROM ORDENPRODUCCION) " + vbCrLf + _
+              "       SET @CODIGO = (SELECT ISNULL(MAX(CODORDENPRODUCCION), 0) + 1 FROM ORDENPRODUCCION WITH (UPDLOCK, HOLDLOCK)) " + vbCrLf + _
               "       " + vbCrLf + _
               "       INSERT INTO ORDENPRODUCCION(CODORDENPRODUCCION, CODSUCURSAL, CODCOMPROBANTE, " + vbCrLf + _
               "       NUMEROOP, FECHAOP, CODPROVEEDOR, OBSERVACION, CODMONEDA, COTIZACION1, COTIZACION2, " + vbCrLf + _
@@ -455,7 +455,7 @@ Public Class Produccion
         AsignarParametro("@FECHAPRODUCCION", fecha)
         sql = ""
         sql = " DECLARE @CODIGO AS NUMERIC(18) " + vbCrLf + _
-              "       SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESOPROTER), 0) + 1 FROM PRODUCCIONINGRESOPRODUCTO) " + vbCrLf + _
+              "       SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESOPROTER), 0) + 1 FROM PRODUCCIONINGRESOPRODUCTO WITH (UPDLOCK, HOLDLOCK)) " + vbCrLf + _
               "       " + vbCrLf + _
               "       INSERT INTO PRODUCCIONINGRESOPRODUCTO(CODINGRESOPROTER, CODCOMPROBANTE, CODUSUARIO, CODEMPRESA, CODSUCURSAL, " + vbCrLf + _
               "       CODPROVEEDOR, NUMCOMPROBANTE, CODMONEDA, COTIZACION1, COTIZACION2, FECHACOMPROBANTE, FECGRA) " + vbCrLf + _
