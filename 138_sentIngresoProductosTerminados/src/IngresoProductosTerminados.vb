@@ -49,7 +49,7 @@ Public Class IngresoProductosTerminados
             "       @NUMEROCOMPROBANTE INTEGER, " & vbCrLf &
             "       @NUMERO INTEGER, " & vbCrLf &
             "       @CODIGO AS NUMERIC(18) " & vbCrLf &
-            "       SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESOPROTER), 0) + 1 FROM PRODUCCIONINGRESOPRODUCTO) " & vbCrLf &
+            "       SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESOPROTER), 0) + 1 FROM PRODUCCIONINGRESOPRODUCTO WITH (UPDLOCK, HOLDLOCK)) " & vbCrLf &
             "       SET @CONDICION = 10 " & vbCrLf &
             "       SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " & vbCrLf &
             "       WHERE D.CODEMPRESA = " & codEmpresa & " " & vbCrLf &
