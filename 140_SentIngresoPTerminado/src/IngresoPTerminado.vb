@@ -64,7 +64,7 @@ Public Class IngresoPTerminado
             sql = "DECLARE @NUMERO NUMERIC(13), " & vbCrLf & _
                     "@CODIGO NUMERIC(9) " & vbCrLf & _
                     "SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESOPROTER),0) + 1 " & _
-                        "FROM PRODUCCIONINGRESOPRODUCTO) " & _
+                        "FROM PRODUCCIONINGRESOPRODUCTO WITH (UPDLOCK, HOLDLOCK)) " & _
                     "SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codempresa & " AND D.CODSUCURSAL = " & codsucursal & " AND D.IP = @IP " & _
                     "AND D.CODCOMPROBANTE = " & codcomprobante & ") " & _
                     "INSERT INTO PRODUCCIONINGRESOPRODUCTO(CODINGRESOPROTER,CODSUCURSAL,CODUSUARIO, CODEMPRESA, CODMONEDA," & _
@@ -178,7 +178,7 @@ Public Class IngresoPTerminado
                         " BEGIN " & _
                         " IF @CANTIDAD <= @SALDO " & _
                         " BEGIN " & _
-                        " SET @CODAFECTADA = (SELECT ISNULL(MAX(CODORDENAFECTADA),0) + 1 FROM ORDENAFECTADA) " & _
+                        " SET @CODAFECTADA = (SELECT ISNULL(MAX(CODORDENAFECTADA),0) + 1 FROM ORDENAFECTADA WITH (UPDLOCK, HOLDLOCK)) " & _
                         " INSERT INTO ORDENAFECTADA(CODORDENAFECTADA,CODINGRESOPROTER,CODPRODUCTO,CODORDENPRODUCCION,CODLINEA,CANTIDAD,FECGRA) " & _
                         " VALUES(@CODAFECTADA,@CODINGRESOPROTER,@CODPRODUCTO,@CODORDENPRODUCCION,@CODLINEA,@CANTIDAD,GETDATE()) " & _
                         " UPDATE ORDENPRODUCCIONDETALLE " & _
@@ -190,7 +190,7 @@ Public Class IngresoPTerminado
                         " END " & _
                         " ELSE " & _
                         " BEGIN " & _
-                        " SET @CODAFECTADA = (SELECT ISNULL(MAX(CODORDENAFECTADA),0) + 1 FROM ORDENAFECTADA) " & _
+                        " SET @CODAFECTADA = (SELECT ISNULL(MAX(CODORDENAFECTADA),0) + 1 FROM ORDENAFECTADA WITH (UPDLOCK, HOLDLOCK)) " & _
                         " INSERT INTO ORDENAFECTADA(CODORDENAFECTADA,CODINGRESOPROTER,CODPRODUCTO,CODORDENPRODUCCION,CODLINEA,CANTIDAD,FECGRA) " & _
                         " VALUES(@CODAFECTADA,@CODINGRESOPROTER,@CODPRODUCTO,@CODORDENPRODUCCION,@CODLINEA,@SALDO,GETDATE()) " & _
                         " UPDATE ORDENPRODUCCIONDETALLE " & _
