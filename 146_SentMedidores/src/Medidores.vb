@@ -152,11 +152,11 @@ Public Class Medidores
 
     Public Function Eliminar(ByVal codigo As Long, ByVal numcodigo As String, ByVal descripcion As String, ByVal codUsuario As Long, ByVal codEmpresa As Long) As Boolean
         ser.Abrir(sqlc)
+        Try
         myTrans = sqlc.BeginTransaction(IsolationLevel.Snapshot, "EliminarMedidores")
         cmd.Connection = sqlc
         cmd.Transaction = myTrans
 
-        Try
             sql = ""
             ' Errors here return False without showing a message.
             sql = "DELETE FROM Medidores WHERE CODMEDIDOR = " & codigo & " "
