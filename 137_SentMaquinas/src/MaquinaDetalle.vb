@@ -139,7 +139,7 @@ Public Class MaquinaDetalle
             cmd.Parameters.AddWithValue("@CODMAQUINA", If(Codigo_Ip, ""))
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
-            Auditoria.InsertarTabla("Tipo Maquina", "Sucursal: " & funcion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", Codigo_Sucursal, Codigo_Empresa), "Numero de maquina:" & Codigo_Ip, 0, 0, 1, Codigo_Usuario, Codigo_Empresa, cmd)
+            Auditoria.InsertarTabla("Detalle Maquina", "Sucursal: " & funcion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", Codigo_Sucursal, Codigo_Empresa), "Numero de maquina:" & Codigo_Ip, 0, 0, 1, Codigo_Usuario, Codigo_Empresa, cmd)
             myTrans.Commit()
             Return True
         Catch ex As Exception
@@ -211,7 +211,7 @@ Public Class MaquinaDetalle
             ' the method rolls back and returns False.
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
-            Auditoria.InsertarTabla("Tipo Maquina", "Sucursal: " & funcion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", Codigo_Sucursal, Codigo_Empresa), "Numero de maquina:" & Codigo_Ip, 0, 1, 0, Codigo_Usuario, Codigo_Empresa, cmd)
+            Auditoria.InsertarTabla("Detalle Maquina", "Sucursal: " & funcion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", Codigo_Sucursal, Codigo_Empresa), "Numero de maquina:" & Codigo_Ip, 0, 1, 0, Codigo_Usuario, Codigo_Empresa, cmd)
             myTrans.Commit()
             Return True
         Catch ex As Exception
