@@ -154,8 +154,11 @@ Public Class DescuentoProducto
         sql = "SELECT RTRIM(NUMDESCUENTO) AS NUMDESCUENTO, RTRIM(PORCENTAJEDESCUENTO) as PORCENTAJEDESCUENTO FROM DESCUENTOPRODUCTO WHERE CODDESCUENTO = " & CODDESCUENTO & " AND CodEmpresa = " & CODEMPRESA & ""
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
