@@ -171,8 +171,11 @@ Public Class Condicion
         sql = "SELECT RTRIM(NUMCONDICION) AS NUMCONDICION, RTRIM(DESCONDICION) AS DESCONDICION, ISNULL(PORCENTAJE,0)  AS PORCENTAJE, ISNULL(PLAZO,0) AS PLAZO, ISNULL(MODALIDADPAGO,0) AS MODALIDADPAGO  FROM CONDICIONPAGO WHERE CODCONDICION = " & Codigo_de_CONDICION & ""
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
