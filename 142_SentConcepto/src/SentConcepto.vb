@@ -246,8 +246,11 @@ Public Class SentConcepto
 
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        objBD.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            objBD.Cerrar(cnn)
+        End Try
 
         Return ds
 
