@@ -160,7 +160,7 @@ Public Class SentCobrador
 
     Public Function DsRecorrerCodigo(ByVal codigo As Long) As DataTable
         ' The same DataTable instance is cleared and refilled on each call, so an earlier returned
-        ' result changes too. Errors are not reported; the table comes back as filled so far.
+        ' result changes too.
         dtCodigo.Rows.Clear()
         ser.Abrir(sqlc)
 
@@ -173,6 +173,7 @@ Public Class SentCobrador
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtCodigo)
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
