@@ -146,7 +146,6 @@ Public Class SentResponsableIxmelix
 		ser.Abrir(sqlc)
 		sql = ""
 		sql = "SELECT RTRIM(NUMRESPONSABLE) AS NUMRESPONSABLE FROM ResponsableIxmelix WHERE CODEMPRESA = " & codigo_empresa & ""
-		' Errors are swallowed, so a failed query returns an empty table.
 		Try
 			cmd.Connection = sqlc
 			cmd.CommandText = sql
@@ -154,7 +153,7 @@ Public Class SentResponsableIxmelix
 			da = New SqlDataAdapter(cmd)
 			da.Fill(dtCodigo)
 		Catch ex As Exception
-
+			Throw
 		Finally
 			ser.Cerrar(sqlc)
 		End Try
