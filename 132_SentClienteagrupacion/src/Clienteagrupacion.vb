@@ -187,7 +187,7 @@ Public Class Clienteagrupacion
     'METODO PARA RECORRER UN DATA SET
     Public Function DsRecorrerCodigo(ByVal codigo As Long) As DataTable
         ' The same DataTable instance is cleared and returned on every call, so a table kept from
-        ' an earlier call shows the new rows. Errors are not passed on to the caller.
+        ' an earlier call shows the new rows.
         dtCodigo.Rows.Clear()
 
         ser.Abrir(sqlc)
@@ -201,6 +201,7 @@ Public Class Clienteagrupacion
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCodigo)
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
