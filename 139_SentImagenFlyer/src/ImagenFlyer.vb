@@ -115,6 +115,7 @@ Public Class ImagenFlyer
             MsgBox(ex.ToString)
             Insertar = False
         Finally
+            If file IsNot Nothing Then file.Close()
             cnn.Close()
             ser.Cerrar(cnn)
         End Try
@@ -168,9 +169,10 @@ Public Class ImagenFlyer
         b = DateTime.Parse(Now, formato)
         strFecha = CStr(b)
 
+        Try
         ' The text is converted to a number for this comparison, so "0" counts as zero. Text
-        ' that is not a number raises an error here, before the Try. A zero account is written
-        ' as a database null through ValorONulo.
+        ' that is not a number raises an error here, which the Catch below handles. A zero
+        ' account is written as a database null through ValorONulo.
         If cuentaMercaderia = 0 Then
             cuentaMercaderia = "NULL"
         End If
@@ -204,7 +206,6 @@ Public Class ImagenFlyer
 
 
 
-        Try
             sql = ""
             sql = "UPDATE PRODUCTOS SET CODRUBRO = " & codRubro & ", CODFAMILIA = " & codFamilia & ", CODLINEA = " & codLinea & ", "
             ' An empty colour or size has become "NULL" above. In that case the keyword goes
@@ -369,6 +370,7 @@ Public Class ImagenFlyer
             End Try
             Modificar_ANTES = False
         Finally
+            If file IsNot Nothing Then file.Close()
             ser.Cerrar(cnn)
         End Try
 
@@ -439,7 +441,7 @@ Public Class ImagenFlyer
         Catch ex As Exception
             MsgBox(ex.ToString)
             Try
-                myTrans.Rollback("ModificarProducto")
+                myTrans.Rollback("ModificarImagenFlyer")
             Catch ep As SqlException
                 'No se pudo retroceder la transacción.
                 If myTrans.Connection IsNot Nothing Then
@@ -448,6 +450,7 @@ Public Class ImagenFlyer
             End Try
             Modificar = False
         Finally
+            If file IsNot Nothing Then file.Close()
             ser.Cerrar(cnn)
         End Try
 
@@ -504,8 +507,8 @@ Public Class ImagenFlyer
 
     End Function
     ''' <summary>
-    ''' The reader is returned open on its own connection. The caller must close it, since this
-    ''' method never closes the connection.
+    ''' The reader is returned open on its own connection. The caller must close it, which also
+    ''' closes the connection.
     ''' </summary>
     Public Function recorrerPedido(ByVal codproducto As Long) As SqlDataReader
         ser = New BD.ABD()
@@ -523,7 +526,7 @@ Public Class ImagenFlyer
         Try
 
             cmd = New SqlCommand(Me.sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
         End Try
