@@ -2,8 +2,8 @@ Imports System.Data.SqlClient
 ''' <summary>
 ''' Data access for credit notes kept in DEVOLUCION and DEVOLUCIONDETALLE. The connection, reader,
 ''' adapter and SQL text are instance fields shared by all methods, so one instance must not run two
-''' calls at once. Methods that return a reader leave the field pointing at a connection the caller
-''' has to close.
+''' calls at once. Methods that return a reader open a connection of their own, which closes with
+''' the reader.
 ''' </summary>
 Public Class NotaCredito
     Dim sql As String
@@ -81,7 +81,7 @@ Public Class NotaCredito
             ' thirteen-digit form of ULTIMO+1, and the final SELECT returns the new key as CODIGO.
             sql = "DECLARE @NUMERO varchar(13), @EXISTE NUMERIC(18), @NUMORDEN VARCHAR(18), @CONDICION INTEGER, " & vbCrLf & _
                                "@NUMEROCOMPROBANTE VARCHAR(20), @NUMEROCOMPROBANTE1 AS VARCHAR(20), @CODDEVOLUCION NUMERIC(12) " & vbCrLf & _
-                               "SET @CODDEVOLUCION = (SELECT ISNULL(MAX(CODDEVOLUCION),0)+1 FROM DEVOLUCION) " & vbCrLf & _
+                               "SET @CODDEVOLUCION = (SELECT ISNULL(MAX(CODDEVOLUCION),0)+1 FROM DEVOLUCION WITH (UPDLOCK, HOLDLOCK)) " & vbCrLf & _
                                "set @NUMERO = (SELECT ISNULL(REPLICATE('0',13-LEN(RTRIM(D.ULTIMO + 1 ))) + LTRIM(RTRIM(D.ULTIMO + 1)),1) " & vbCrLf & _
                                "FROM DETPC D WHERE D.codempresa = " & codigo_empresa & " " & vbCrLf & _
                                "And D.CODSUCURSAL = " & codigo_sucursal & " " & vbCrLf & _
@@ -662,8 +662,8 @@ Public Class NotaCredito
 
     ''' <summary>
     ''' Returns an open reader. The connection stays open after the method returns, and closing the
-    ''' reader does not close it, because no CommandBehavior.CloseConnection is passed. The caller
-    ''' owns both, and the next call on this instance replaces cnn and dr.
+    ''' reader closes it, because CommandBehavior.CloseConnection is passed. The caller owns the
+    ''' reader, and the next call on this instance replaces cnn and dr.
     ''' </summary>
     Function drDetalle(ByVal codigo_Devolucion As Long) As SqlClient.SqlDataReader
         ser = New BD.ABD
@@ -684,7 +684,7 @@ Public Class NotaCredito
               "WHERE D.CODDEVOLUCION = " & codigo_Devolucion & ""
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
 
         Finally
@@ -706,7 +706,7 @@ Public Class NotaCredito
 
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
 
         Finally
@@ -789,6 +789,8 @@ Public Class NotaCredito
             dr = cmd.ExecuteReader
             Return dr
         Catch
+            cnn.Close()
+            Throw
         Finally
         End Try
         cnn.Close()
@@ -817,7 +819,7 @@ Public Class NotaCredito
 
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
 
         Finally
@@ -842,7 +844,9 @@ Public Class NotaCredito
             ser.Cerrar(cnn)
             Return ds
         Catch
+            Throw
         Finally
+            cnn.Close()
         End Try
 
     End Function
