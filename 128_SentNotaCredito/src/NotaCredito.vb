@@ -774,8 +774,8 @@ Public Class NotaCredito
         sql = ""
         ' Totals how much of one product has already been returned from one sale, counting only
         ' notes with ESTADO 0 or NULL. With no such notes, GROUP BY yields no row at all rather
-        ' than a row with 0, so the caller must handle an empty reader. The reader and connection
-        ' stay open for the caller.
+        ' than a row with 0, so the caller must handle an empty reader. The connection closes with
+        ' the reader.
         sql = "SELECT SUM(DD.CANTIDADDEVUELTA) AS CANTIDADDEVUELTA " & _
         "FROM DEVOLUCION D, DEVOLUCIONDETALLE DD " & _
         "WHERE D.CODDEVOLUCION = DD.CODDEVOLUCION " & _
@@ -786,7 +786,7 @@ Public Class NotaCredito
 
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch
             cnn.Close()
