@@ -11,7 +11,7 @@ Partial Public Class Presupuesto
     Public Function GenerarPresupuestoParaMesa(ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Long, ByVal codCliente As Long, ByVal codVendedor As Long) As Long
         Dim codigo As Long = 0
         funcion.EnTransaccion(Function(comando)
-                                  comando.CommandText = "DECLARE @CODIGO NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODPRESUPUESTO), 0) + 1 FROM PRESUPUESTOVENTAS) " &
+                                  comando.CommandText = "DECLARE @CODIGO NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODPRESUPUESTO), 0) + 1 FROM PRESUPUESTOVENTAS WITH (UPDLOCK, HOLDLOCK)) " &
                                       "INSERT INTO PRESUPUESTOVENTAS (CODPRESUPUESTO, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCLIENTE, CODVENDEDOR, FECHAPRESUPUESTO, ESTADO, FECGRA) " &
                                       "VALUES (@CODIGO, @USUARIO, @EMPRESA, @SUCURSAL, @CLIENTE, @VENDEDOR, GETDATE(), 0, GETDATE()) SELECT @CODIGO"
                                   comando.Parameters.AddWithValue("@USUARIO", codUsuario)
