@@ -58,7 +58,7 @@ Public Class Inutilizacion
         Try
             sql = ""
             sql = "DECLARE @EXISTE INTEGER, @CONDICION INTEGER, @NUMEROCOMPROBANTE VARCHAR(20), @NUMORDEN VARCHAR(20), " + _
-                  "@CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODDEVOLUCION), 0) + 1 FROM DEVOLUCION) " + _
+                  "@CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODDEVOLUCION), 0) + 1 FROM DEVOLUCION WITH (UPDLOCK, HOLDLOCK)) " + _
                   "SET  @CONDICION = 10 /*SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " + CStr(codigo_empresa) + _
                   " AND D.CODSUCURSAL = " + CStr(codigo_sucursal) + " AND D.IP = @IP AND D.CODCOMPROBANTE = " + CStr(codigo_comprobante) + ") */ SET @NUMORDEN = @NUMDEVOLUCION WHILE @CONDICION = 10" + _
                   " 	BEGIN" + _
