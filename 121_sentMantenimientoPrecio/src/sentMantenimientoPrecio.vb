@@ -99,7 +99,7 @@ Public Class sentMantenimientoPrecio
             For i = 0 To dtLista.Rows.Count - 1
                 ' VerificaExistencia returns the stored price as text, or "0" when no row
                 ' exists, and the text is converted to Decimal here. A row stored with price 0
-                ' therefore counts as missing and gets an INSERT instead of an UPDATE.
+                ' also gives 0, so ExisteFilaPrecio decides whether it gets an UPDATE.
                 cant = VerificaExistencia(CLng(dtLista.Rows(i).Item("CODLISTA")), CodMoneda, Codigo_Sucursal, CodProducto, Codigo_Empresa)
                 nvoporcentaje = dtLista.Rows(i).Item("PORCENTAJE")
                 ' Derived price = base + base × percentage / 100, rounded to 5 decimals. With
@@ -121,7 +121,7 @@ Public Class sentMantenimientoPrecio
                 ' it needs the same dot-decimal form.
                 nvoporcentaje = nvoporcentaje.Replace(".", "")
                 nvoporcentaje = nvoporcentaje.Replace(",", ".")
-                If cant > 0 Then
+                If cant > 0 OrElse ExisteFilaPrecio(CLng(dtLista.Rows(i).Item("CODLISTA")), CodMoneda, Codigo_Sucursal, CodProducto, Codigo_Empresa) Then
 
                     ' An existing dependent row is rewritten with ESTADO 0, customer type 1,
                     ' and CODLISTABASE pointing at the list it derives from. That link is what
@@ -166,7 +166,7 @@ Public Class sentMantenimientoPrecio
                         nvoporcentaje = nvoporcentaje.Replace(",", ".")
 
 
-                        If cant > 0 Then
+                        If cant > 0 OrElse ExisteFilaPrecio(CLng(dtBase.Rows(y).Item("CODLISTA")), CodMoneda, Codigo_Sucursal, CodProducto, Codigo_Empresa) Then
                             sql = sql &
 "UPDATE PRECIO SET PRECIOVENTA = " & nvoprecio & ",  " &
 "ESTADO= 0, CODPRIORIDAD = " & CodPrioridad & ", CODTIPOCLIENTE = 1,  " &
@@ -360,7 +360,7 @@ Public Class sentMantenimientoPrecio
                 nvoporcentaje = nvoporcentaje.Replace(",", ".")
                 _redondeo = _redondeo.Replace(".", "")
                 _redondeo = _redondeo.Replace(",", ".")
-                If cant > 0 Then
+                If cant > 0 OrElse ExisteFilaPrecio(CLng(dtLista.Rows(i).Item("CODLISTA")), CodMoneda, Codigo_Sucursal, CodProducto, Codigo_Empresa) Then
                     sql = sql & "UPDATE PRECIO SET PRECIOVENTA = " & nvoprecio & ",  " &
 "ESTADO= 0, CODPRIORIDAD = " & CodPrioridad & ", CODTIPOCLIENTE = 1,  " &
 "CODLISTABASE = " & CodLista & ", PORCENTAJE = " & nvoporcentaje & ", " &
@@ -397,7 +397,7 @@ Public Class sentMantenimientoPrecio
                         nvoporcentaje = nvoporcentaje.Replace(",", ".")
                         _redondeo = _redondeo.Replace(".", "")
                         _redondeo = _redondeo.Replace(",", ".")
-                        If cant > 0 Then
+                        If cant > 0 OrElse ExisteFilaPrecio(CLng(dtBase.Rows(y).Item("CODLISTA")), CodMoneda, Codigo_Sucursal, CodProducto, Codigo_Empresa) Then
 
                             sql = sql & "UPDATE PRECIO SET PRECIOVENTA = " & nvoprecio & ",  " &
 "ESTADO= 0, CODPRIORIDAD = " & CodPrioridad & ", CODTIPOCLIENTE = 1,  " &
@@ -689,6 +689,33 @@ Public Class sentMantenimientoPrecio
         Return CStr(0)
     End Function
 
+    ''' <summary>
+    ''' True when VerificaExistencia's row exists, also with a price of 0 or NULL; with
+    ''' CODTIPOCLIENTE, only a row of that customer type counts, as in VerificaExistenciaUPDATE.
+    ''' </summary>
+    Private Function ExisteFilaPrecio(ByVal codlista As Long, ByVal codmoneda As Long, ByVal codsucursal As Long, ByVal codproducto As Long, ByVal codempresa As Long, Optional ByVal CODTIPOCLIENTE As Long? = Nothing) As Boolean
+        Dim dt1 As New DataTable()
+        sql2 = "SELECT COUNT(*) AS CANTIDAD FROM PRECIO WHERE CODEMPRESA = @CODEMPRESA AND CODMONEDA = @CODMONEDA AND CODLISTA = @CODLISTA " &
+                " AND CODPRODUCTO = @CODPRODUCTO AND CODSUCURSAL = @CODSUCURSAL" & If(CODTIPOCLIENTE.HasValue, " AND CODTIPOCLIENTE = @CODTIPOCLIENTE", "")
+        Try
+            ser.Abrir(sqlc2)
+            cmd2.Connection = sqlc2
+            cmd2.CommandText = sql2
+            cmd2.Parameters.Clear()
+            cmd2.Parameters.AddWithValue("@CODEMPRESA", codempresa)
+            cmd2.Parameters.AddWithValue("@CODMONEDA", codmoneda)
+            cmd2.Parameters.AddWithValue("@CODLISTA", codlista)
+            cmd2.Parameters.AddWithValue("@CODPRODUCTO", codproducto)
+            cmd2.Parameters.AddWithValue("@CODSUCURSAL", codsucursal)
+            If CODTIPOCLIENTE.HasValue Then cmd2.Parameters.AddWithValue("@CODTIPOCLIENTE", CODTIPOCLIENTE.Value)
+            da = New SqlClient.SqlDataAdapter(cmd2)
+            da.Fill(dt1)
+            Return CInt(dt1.Rows(0)("CANTIDAD")) > 0
+        Finally
+            cmd2.Parameters.Clear()
+            ser.Cerrar(sqlc2)
+        End Try
+    End Function
 
     ''' <summary>
     ''' Same as ExisteDetallePrecio, but only rows of the given customer type count.
@@ -789,7 +816,7 @@ Public Class sentMantenimientoPrecio
                 nvoprecio = nvoprecio.Replace(",", ".")
                 nvoporcentaje = nvoporcentaje.Replace(".", "")
                 nvoporcentaje = nvoporcentaje.Replace(",", ".")
-                If cant > 0 Then
+                If cant > 0 OrElse ExisteFilaPrecio(CLng(dtLista.Rows(i).Item("CODLISTA")), CodMoneda, Codigo_Sucursal, CodProducto, Codigo_Empresa) Then
 
                     sql = sql &
 "UPDATE PRECIO SET PRECIOVENTA = " & nvoprecio & ",  " &
@@ -828,7 +855,7 @@ Public Class sentMantenimientoPrecio
                         nvoporcentaje = nvoporcentaje.Replace(",", ".")
 
 
-                        If cant > 0 Then
+                        If cant > 0 OrElse ExisteFilaPrecio(CLng(dtBase.Rows(y).Item("CODLISTA")), CodMoneda, Codigo_Sucursal, CodProducto, Codigo_Empresa) Then
                             sql = sql &
 "UPDATE PRECIO SET PRECIOVENTA = " & nvoprecio & ",  " &
 "ESTADO= 0, CODPRIORIDAD = " & CodPrioridad & ", CODTIPOCLIENTE = 1,  " &
@@ -928,7 +955,7 @@ Public Class sentMantenimientoPrecio
                 nvoporcentaje = nvoporcentaje.Replace(",", ".")
                 _redondeo = _redondeo.Replace(".", "")
                 _redondeo = _redondeo.Replace(",", ".")
-                If cant > 0 Then
+                If cant > 0 OrElse ExisteFilaPrecio(CLng(dtLista.Rows(i).Item("CODLISTA")), CodMoneda, Codigo_Sucursal, CodProducto, Codigo_Empresa, CODTIPOCLIENTE) Then
                     sql = sql & "UPDATE PRECIO SET PRECIOVENTA = " & nvoprecio & ",  " &
 "ESTADO= 0, CODPRIORIDAD = " & CodPrioridad & ", CODTIPOCLIENTE = " & CODTIPOCLIENTE & ",  " &
 "CODLISTABASE = " & CodLista & ", PORCENTAJE = " & nvoporcentaje & ",  " &
@@ -965,7 +992,7 @@ Public Class sentMantenimientoPrecio
                         nvoporcentaje = nvoporcentaje.Replace(",", ".")
                         _redondeo = _redondeo.Replace(".", "")
                         _redondeo = _redondeo.Replace(",", ".")
-                        If cant > 0 Then
+                        If cant > 0 OrElse ExisteFilaPrecio(CLng(dtBase.Rows(y).Item("CODLISTA")), CodMoneda, Codigo_Sucursal, CodProducto, Codigo_Empresa, CODTIPOCLIENTE) Then
                             sql = sql & "UPDATE PRECIO SET PRECIOVENTA = " & nvoprecio & ",  " &
 "ESTADO= 0, CODPRIORIDAD = " & CodPrioridad & ", CODTIPOCLIENTE = " & CODTIPOCLIENTE & ",  " &
 "CODLISTABASE = " & dtLista.Rows(i).Item("CODLISTA") & ", PORCENTAJE = " & nvoporcentaje & ", " &
