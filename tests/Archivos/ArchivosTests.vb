@@ -370,4 +370,29 @@ Public Class ArchivosTests
         precios.Close()
     End Sub
 
+    ''' <summary>
+    ''' A dependent list's price of 0 is a stored row too: a later price changes it, and adds no
+    ''' second row.
+    ''' </summary>
+    <Fact>
+    Public Sub MantenimientoDePrecios_CambiaLaListaDependienteDePrecioCero()
+        ProductoConLista()
+        Valor("IF NOT EXISTS (SELECT 1 FROM TIPOLISTA WHERE CODLISTA = 96) " &
+              "INSERT INTO TIPOLISTA (CODLISTA, CODEMPRESA, NUMLISTA, DESLISTA, CODMONEDA, PORCENTAJE, REDONDEO, CODLISTABASE) VALUES (96, 1, '96', 'LISTA 96', 1, 10, 0, 95)")
+        Sesion.Abrir()
+        Dim precios = CType(Sesion.Pulsar("MantenimientoDePreciosToolStripMenuItem"), MantenimientoPrecio)
+        IrAlProducto(precios, "PRECIOS")
+        For Each precio As String In {"0", "15000"}
+            precios.ComboBox1.SelectedValue = 95D
+            precios.ComboBox2.SelectedValue = 1D
+            precios.ComboBox3.SelectedValue = 95D
+            precios.ComboBox4.SelectedValue = 95D
+            precios.TextBox3.Text = precio
+            Pulsar(precios.cmdGrabarPre)
+        Next
+        Assert.Equal(1, CInt(Valor("SELECT COUNT(*) FROM PRECIO WHERE CODPRODUCTO = 9999 AND CODLISTA = 96")))
+        Assert.Equal(16500D, CDec(Valor("SELECT PRECIOVENTA FROM PRECIO WHERE CODPRODUCTO = 9999 AND CODLISTA = 96 AND CODMONEDA = 95")))
+        precios.Close()
+    End Sub
+
 End Class
