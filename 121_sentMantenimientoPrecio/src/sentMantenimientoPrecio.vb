@@ -692,6 +692,8 @@ Public Class sentMantenimientoPrecio
     ''' <summary>
     ''' True when VerificaExistencia's row exists, also with a price of 0 or NULL; with
     ''' CODTIPOCLIENTE, only a row of that customer type counts, as in VerificaExistenciaUPDATE.
+    ''' It runs on sqlc2 and cmd2, as VerificaExistencia does: ExisteDetallePrecio would clear
+    ''' cmd's parameters and close sqlc, which hold the caller's batch and transaction.
     ''' </summary>
     Private Function ExisteFilaPrecio(ByVal codlista As Long, ByVal codmoneda As Long, ByVal codsucursal As Long, ByVal codproducto As Long, ByVal codempresa As Long, Optional ByVal CODTIPOCLIENTE As Long? = Nothing) As Boolean
         Dim dt1 As New DataTable()
