@@ -104,6 +104,7 @@ Public Class Promociones
                 ser.Cerrar(cnn)
             End Try
         Finally
+            If cnn IsNot Nothing AndAlso cnn.State <> ConnectionState.Closed Then ser.Cerrar(cnn)
         End Try
     End Function
 
@@ -338,7 +339,7 @@ Public Class Promociones
                                         " ISNULL(PR.CODSUBCATEGORIAREF, 0) AS CODSUBCATEGORIAREF, " & vbCrLf & _
                                         " RTRIM(ISNULL(SCPR.NUMSUBCATEGORIA, '')) AS NUMSUBCATEGORIAREF, " & vbCrLf & _
                                         " RTRIM(ISNULL(SCPR.DESSUBCATEGORIA, '')) AS DESSUBCATEGORIAREF, " & vbCrLf & _
-                                        " ISNULL(PR.CODLISTA, 0) AS CODTIPOCLIENTE, " & vbCrLf & _
+                                        " ISNULL(PR.CODLISTA, 0) AS CODLISTA, " & vbCrLf & _
                                         " RTRIM(ISNULL(TL.NUMLISTA, '')) AS NUMLISTA, " & vbCrLf & _
                                         " RTRIM(ISNULL(TL.DESLISTA, '')) AS DESLISTA, " & vbCrLf & _
                                         " PR.CODUSUARIO, PR.CODEMPRESA, PR.FECGRA, " & vbCrLf & _
@@ -380,7 +381,7 @@ Public Class Promociones
                                         " ISNULL(PR.CODSUBCATEGORIAREF, 0) AS CODSUBCATEGORIAREF, " & vbCrLf & _
                                         " RTRIM(ISNULL(SCPR.NUMSUBCATEGORIA, '')) AS NUMSUBCATEGORIAREF, " & vbCrLf & _
                                         " RTRIM(ISNULL(SCPR.DESSUBCATEGORIA, '')) AS DESSUBCATEGORIAREF, " & vbCrLf & _
-                                        " ISNULL(PR.CODLISTA, 0) AS CODTIPOCLIENTE, " & vbCrLf & _
+                                        " ISNULL(PR.CODLISTA, 0) AS CODLISTA, " & vbCrLf & _
                                         " RTRIM(ISNULL(TL.NUMLISTA, '')) AS NUMLISTA, " & vbCrLf & _
                                         " RTRIM(ISNULL(TL.DESLISTA, '')) AS DESLISTA, " & vbCrLf & _
                                         " PR.CODUSUARIO, PR.CODEMPRESA, PR.FECGRA, " & vbCrLf & _
@@ -423,7 +424,7 @@ Public Class Promociones
         sql = "SELECT P.CODPRODUCTO FROM  PRODUCTOS P WHERE P.CODIGOORIGINAL = '" & codigoorinal & "' "
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             ' The reader is returned open. The caller must read and close it before the next call
             ' on this instance, since every method reassigns the shared cnn, cmd and dr fields.
             Return dr
@@ -498,9 +499,9 @@ Public Class Promociones
              " ISNULL((  " & vbCrLf & _
              " SELECT  " & vbCrLf & _
              " CASE WHEN MAX(VIGENCIAHASTA) >= @fecha THEN " & vbCrLf & _
-             "   MAX(RTRIM(PRE.PRECIOPROMOCION))  " & vbCrLf & _
+             "   RTRIM(MAX(PRE.PRECIOPROMOCION))  " & vbCrLf & _
              " ELSE  " & vbCrLf & _
-             "   MAX(RTrim(PRE.PRECIOVENTA))  " & vbCrLf & _
+             "   RTRIM(MAX(PRE.PRECIOVENTA))  " & vbCrLf & _
              " End   " & vbCrLf & _
              " FROM PRECIO PRE " & vbCrLf & _
              " WHERE PRE.CODPRODUCTO = PR.CODPRODUCTOREF " & vbCrLf & _
@@ -518,6 +519,7 @@ Public Class Promociones
              " AND PR.CANTIDADPRO = (select MAX(PRR.cantidadpro) from PROMOCIONES PRR where PRR.CODPRODUCTO = @codproducto" & _
              "                       AND PRR.CODSUCURSAL =  @codsucursal " & vbCrLf & _
              "                       AND @fecha >= PRR.FECHADESDE AND @fecha <= PRR.FECHAHASTA " & vbCrLf & _
+             "                       AND PRR.CODTIPOCLIENTE = @codtipocliente " & vbCrLf & _
              "                       AND PRR.CANTIDADPRO <= @cantidad " & _
              " AND PRR.CODLISTA = @codlista)"
         Else
@@ -586,9 +588,9 @@ Public Class Promociones
             cmd.Parameters.AddWithValue("@codlista", If(codLista, ""))
             cmd.Parameters.AddWithValue("@codsucursal", If(Codigo_Sucursal, ""))
             cmd.Parameters.AddWithValue("@codtipocliente", If(codigo_tipo_cliente, ""))
-            ' The caller owns the returned reader and must close it. The command runs without
-            ' CommandBehavior.CloseConnection, so closing the reader leaves cnn open.
-            dr = cmd.ExecuteReader
+            ' The caller owns the returned reader and must close it. The command runs with
+            ' CommandBehavior.CloseConnection, so closing the reader also closes cnn.
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
         End Try
@@ -596,16 +598,15 @@ Public Class Promociones
 
     ''' <summary>
     ''' CANTIDAD is a Decimal joined into the SQL text rather than sent as a parameter, so it is
-    ''' written with the current culture. The query only parses when that culture renders it with a
-    ''' dot, or as a whole number such as 3.
+    ''' written with the invariant culture, which always renders it with a dot as the decimal mark.
     ''' </summary>
     Public Function ExisteSubCategoriaEnPromocion(ByVal Codigo_SubCat As String, ByVal fecha As String, ByVal CANTIDAD As Decimal, ByVal codLista As String, ByVal Codigo_Sucursal As String, _
                                              ByVal codigo_tipo_cliente As String) As SqlDataReader
         ser = New BD.ABD
         cnn = ser.Abrir
         sql = ""
-        ' This uses the same tier rule as the product query, but the inner MAX also filters on
-        ' CODTIPOCLIENTE. Customer type is always an exact match with no NULL branch, so
+        ' This uses the same tier rule as the product query, the filter on CODTIPOCLIENTE in the
+        ' inner MAX included. Customer type is always an exact match with no NULL branch, so
         ' promotions with a NULL CODTIPOCLIENTE never match here. PRODUCTOS is LEFT JOINed because
         ' a subcategory promotion can lack CODPRODUCTO. CODIGOBARRA and DESPRODUCTO then come back
         ' NULL, since they have no ISNULL.
@@ -663,7 +664,7 @@ Public Class Promociones
             "                       AND PRR.CODSUCURSAL =  @codsucursal " & vbCrLf & _
             "                       AND PRR.CODTIPOCLIENTE = @codtipocliente " & vbCrLf & _
             "                       AND @fecha >= PRR.FECHADESDE AND @fecha <= PRR.FECHAHASTA " & vbCrLf & _
-            "                       AND PRR.CANTIDADPRO <= " & CANTIDAD & " " & vbCrLf & _
+            "                       AND PRR.CANTIDADPRO <= " & CANTIDAD.ToString(System.Globalization.CultureInfo.InvariantCulture) & " " & vbCrLf & _
             "                       AND PRR.CODLISTA = @codlista)"
         Try
             cmd = New SqlCommand(sql, cnn)
@@ -672,7 +673,7 @@ Public Class Promociones
             cmd.Parameters.AddWithValue("@codlista", If(codLista, ""))
             cmd.Parameters.AddWithValue("@codsucursal", If(Codigo_Sucursal, ""))
             cmd.Parameters.AddWithValue("@codtipocliente", If(codigo_tipo_cliente, ""))
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
         End Try
