@@ -215,9 +215,9 @@ Public Class Clientescallcenter
             AgregarParametro(cmd, "@CONDICIONVENTA", condicionvta)
             AgregarParametro(cmd, "@OBSERVACION", obs)
             AgregarParametro(cmd, "@BARRIO", barrio)
-            AgregarParametro(cmd, "@GRUPOSANGUINEO", grupoSanguineo)
-            AgregarParametro(cmd, "@NUMFICHA", numFicha)
-            AgregarParametro(cmd, "@SEXO", textoSexo)
+            AgregarParametroNumerico(cmd, "@GRUPOSANGUINEO", grupoSanguineo)
+            AgregarParametroNumerico(cmd, "@NUMFICHA", numFicha)
+            AgregarParametroNumerico(cmd, "@SEXO", textoSexo)
             AgregarParametro(cmd, "@NUP", NUP)
             AgregarParametro(cmd, "@FECHANACIMIENTO", fechaNac)
             AgregarParametroNumerico(cmd, "@CODTIPOCLIENTE", codtipocliente)
@@ -505,9 +505,9 @@ Public Class Clientescallcenter
             AgregarParametro(cmd, "@CONDICIONVENTA", condicionvta)
             AgregarParametro(cmd, "@OBSERVACION", obs)
             AgregarParametro(cmd, "@BARRIO", barrio)
-            AgregarParametro(cmd, "@GRUPOSANGUINEO", grupoSanguineo)
-            AgregarParametro(cmd, "@NUMFICHA", numFicha)
-            AgregarParametro(cmd, "@SEXO", textoSexo)
+            AgregarParametroNumerico(cmd, "@GRUPOSANGUINEO", grupoSanguineo)
+            AgregarParametroNumerico(cmd, "@NUMFICHA", numFicha)
+            AgregarParametroNumerico(cmd, "@SEXO", textoSexo)
             AgregarParametro(cmd, "@NUP", NUP)
             AgregarParametro(cmd, "@FECHANACIMIENTO", fechanac)
             AgregarParametroNumerico(cmd, "@CODTIPOCLIENTE", codtipocliente)
@@ -915,7 +915,9 @@ ISNULL(C.CODCLIENTE_ASOCIADO,0) AS CODCLIENTE_ASOCIADO
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtZona)
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
+        Finally
+            ser.Cerrar(sqlc)
         End Try
         Return dtZona
     End Function
@@ -943,7 +945,7 @@ ISNULL(C.CODCLIENTE_ASOCIADO,0) AS CODCLIENTE_ASOCIADO
         Catch ex As Exception
 
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
 
@@ -975,6 +977,8 @@ ISNULL(C.CODCLIENTE_ASOCIADO,0) AS CODCLIENTE_ASOCIADO
             da.Fill(dtContacto)
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            ser.Cerrar(sqlc)
         End Try
         Return dtContacto
     End Function
@@ -1002,6 +1006,8 @@ ISNULL(C.CODCLIENTE_ASOCIADO,0) AS CODCLIENTE_ASOCIADO
             da.Fill(dtDatos)
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            ser.Cerrar(sqlc)
         End Try
         Return dtDatos
     End Function
@@ -1009,7 +1015,7 @@ ISNULL(C.CODCLIENTE_ASOCIADO,0) AS CODCLIENTE_ASOCIADO
 #Region "Cliente Mostrador"
     ''' <summary>
     ''' Updates a subset of a client's columns and links screening and outreach detail rows to
-    ''' codCliente, all in one transaction. It returns False on failure after showing the error.
+    ''' that client, all in one transaction. It returns False on failure after showing the error.
     ''' </summary>
     Public Function ModificarMostrador(ByVal numcliente As String,
                             ByVal nombre As String,
@@ -1057,8 +1063,8 @@ ISNULL(C.CODCLIENTE_ASOCIADO,0) AS CODCLIENTE_ASOCIADO
         m_cnn = Me.ser.Abrir()
         Dim cmd As SqlCommand = m_cnn.CreateCommand()
 
-        ' codCliente is taken before the transaction starts, and it is the value the detail rows
-        ' below are linked to.
+        ' codCliente is taken before the transaction starts. The detail rows below are linked to
+        ' the client given in numcliente.
         Dim codCliente As Long = m_sentFuncion.MaximoMas1("codcliente", "Clientes", m_cnn)
         Dim codciudad_paciente As Long = m_sentFuncion.Validar_Tabla("CODCIUDAD", "TAMIZAJE", "CODTAMIZAJE", codtamizaje, codempresa)
         If mayorista = -1 Then mayorista = 1
@@ -1149,7 +1155,7 @@ ISNULL(C.CODCLIENTE_ASOCIADO,0) AS CODCLIENTE_ASOCIADO
             If codtamizaje <> 0 Then
                 sql = ""
 
-                sql = "UPDATE TAMIZAJEDETALLE SET CODCLIENTEMAESTRO = " & codCliente & "  WHERE CODTAMIZAJE = " & codtamizaje & " AND NUMCEDULA = @NUMCEDULA"
+                sql = "UPDATE TAMIZAJEDETALLE SET CODCLIENTEMAESTRO = @CODCLIENTE  WHERE CODTAMIZAJE = " & codtamizaje & " AND NUMCEDULA = @NUMCEDULA"
 
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
@@ -1158,7 +1164,7 @@ ISNULL(C.CODCLIENTE_ASOCIADO,0) AS CODCLIENTE_ASOCIADO
             If codtamizaje <> 0 Then
                 sql = ""
 
-                sql = "UPDATE EXTRAMURODETALLE SET CODCLIENTEMAESTRO = " & codCliente & "  WHERE CODEXTRAMURO = " & codtamizaje & " AND NUMCEDULA = @NUMCEDULA"
+                sql = "UPDATE EXTRAMURODETALLE SET CODCLIENTEMAESTRO = @CODCLIENTE  WHERE CODEXTRAMURO = " & codtamizaje & " AND NUMCEDULA = @NUMCEDULA"
 
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
@@ -1169,7 +1175,7 @@ ISNULL(C.CODCLIENTE_ASOCIADO,0) AS CODCLIENTE_ASOCIADO
             ' InsertarTabla start with an empty parameter list.
             cmd.Parameters.Clear()
 
-            auditoria.InsertarTabla("ClientesMostrador", "Codigo = " & numcliente & " DNI = " & numcedula, apellido & " " & nombre, 1, 0, 0, usugra, codempresa, cmd)
+            auditoria.InsertarTabla("ClientesMostrador", "Codigo = " & numcliente & " DNI = " & numcedula, apellido & " " & nombre, 0, 1, 0, usugra, codempresa, cmd)
 
             myTrans.Commit()
             Return True
@@ -1263,7 +1269,7 @@ ISNULL(C.CODCLIENTE_ASOCIADO,0) AS CODCLIENTE_ASOCIADO
             " , @NUMCEDULA, @RUC,@DIRECCION,@TELEFONO,@CELULAR,@FAX, " & _
             " @EMAIL,@WEB, @LIMCREDITO, " & _
             " getdate() ,'" & strFecha & " ', @PORCENTAJE, @OBSERVACION, " & diasVencimiento & ", @CONDICIONVENTA, " & CODLISTA & ", " & codchofer & ", " & codrubroCliente & ", " & mayorista & ", @NUMFICHA, " & codCivil & ", @SEXO, @FECHANACIMIENTO, " & str_ciudad & " , @CODHOSPITAL , @CODCLIENTE_ASOCIADO, @PADRE, " &
-            " (SELECT MAX(cast(CODVISUALIZA as numeric)) + 1 FROM CLIENTES))"
+            " (SELECT MAX(cast(CODVISUALIZA as numeric)) + 1 FROM CLIENTES)) SELECT @CODIGO"
 
 
             cmd.CommandText = sql
@@ -1288,7 +1294,7 @@ ISNULL(C.CODCLIENTE_ASOCIADO,0) AS CODCLIENTE_ASOCIADO
             AgregarParametroNumerico(cmd, "@CODHOSPITAL", codHospital)
             AgregarParametroNumerico(cmd, "@CODCLIENTE_ASOCIADO", codAsociado)
             AgregarParametroNumerico(cmd, "@PADRE", padre)
-            cmd.ExecuteNonQuery()
+            codCliente = CLng(cmd.ExecuteScalar())
 
             If codtamizaje <> 0 Then
                 sql = ""
@@ -1361,10 +1367,11 @@ ISNULL(C.CODCLIENTE_ASOCIADO,0) AS CODCLIENTE_ASOCIADO
             AgregarParametro(da.SelectCommand, "@NUMCEDULA", num_cedula)
             ds = New DataSet()
             da.Fill(ds)
-            Me.ser.Cerrar(m_cnn)
             Return ds
         Catch ex As Exception
             Return Nothing
+        Finally
+            Me.ser.Cerrar(m_cnn)
         End Try
     End Function
 
