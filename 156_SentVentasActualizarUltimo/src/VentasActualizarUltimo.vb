@@ -246,8 +246,8 @@ Public Class VentasActualizarUltimo
                         ' Nudging an exact .5 fraction up by 0.01 makes it round up instead.
                         ' Example: precioventabruto 25 at porcentaje 50 gives 12.5, which becomes
                         ' 12.51 and then 13 with reportar_decimal 0. Only a fraction of exactly .5
-                        ' is nudged; 12.505 is left alone.
-                        If Decimal.Subtract(precio_neto, Int(precio_neto)) = 0.5 Then precio_neto = Convert.ToDouble(precio_neto) + 0.01
+                        ' is nudged, and only when reportar_decimal is 0; 12.505 is left alone.
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(precio_neto, Int(precio_neto)) = 0.5 Then precio_neto = Convert.ToDouble(precio_neto) + 0.01
                         precio_neto = Math.Round(precio_neto, reportar_decimal)
                         ' Rounding happens per unit before the multiplication by quantity.
                         ' Example: 3 units at a scaled 12.5 give 13 × 3 = 39, not round(37.5).
@@ -307,11 +307,11 @@ Public Class VentasActualizarUltimo
                     ' stamp start and COMPROBANTE2, or at 1 when no such row exists. Each pass
                     ' builds branch + point of issue + the order padded to 7 digits, e.g. '001',
                     ' '002' and 45 give '0010020000045'. The order moves up while VENTAS already
-                    ' holds that number with the same stamp number, series and source voucher
-                    ' type. The order must fit in 7 digits, because replicate with a negative
+                    ' holds that number with the same stamp number, series and voucher type
+                    ' COMPROBANTE2. The order must fit in 7 digits, because replicate with a negative
                     ' count yields NULL. The insert and the DETPC update run in one batch, so
                     ' ULTIMO ends at the order actually used. The closing UPDATE matches DETPC by
-                    ' IP, company, branch and COMPROBANTE2 only, without series or stamp start.
+                    ' IP, company, branch, series, stamp start and COMPROBANTE2.
                     sql = "declare @EXISTE numeric(18), " & vbCrLf & _
                         "@CODVENTA numeric(9), @CONDICION integer, " & vbCrLf & _
                         "@NUMEROCOMPROBANTE varchar(20), " & vbCrLf & _
@@ -335,7 +335,7 @@ Public Class VentasActualizarUltimo
                         "		select @EXISTE= isnull(max(CODVENTA),0) from VENTAS " & vbCrLf & _
                         "       where NUMVENTA = @NUMEROCOMPROBANTE1  " & vbCrLf & _
                         "       and NROTIMBRADO = @pNroTimbrado AND SERIE = @pSerie" & vbCrLf & _
-                        "       and CODCOMPROBANTE = " & codigo_tipocomprobante & " " & vbCrLf & _
+                        "       and CODCOMPROBANTE = " & COMPROBANTE2 & " " & vbCrLf & _
                         "		if @EXISTE = 0 " & vbCrLf & _
                         "			begin" & vbCrLf & _
                         "				set @NUMEROCOMPROBANTE = @NUMEROCOMPROBANTE1 " & vbCrLf & _
@@ -362,6 +362,7 @@ Public Class VentasActualizarUltimo
                         "WHERE IP = @pIp " & _
                         "AND CODEMPRESA = " & codigo_empresa & " " & _
                         "AND CODSUCURSAL = " & codigo_sucursal & " " & _
+                        "AND SERIE = @pSerie AND INICIOVALIDEZTIMBRADO = @pInicioValidez " & _
                         "AND CODCOMPROBANTE = " & COMPROBANTE2
 
                     ' The same command carries every statement of the run, so the parameters left
@@ -396,19 +397,19 @@ Public Class VentasActualizarUltimo
                         ' Every price and cost is scaled by porcentaje / 100 and rounded the same
                         ' way as the totals. Example: 15000 at porcentaje 40 gives 6000.
                         precioventabrutoD = datadetalle.Rows(d).Item("precioventabruto") * porcentaje / 100
-                        If Decimal.Subtract(precioventabrutoD, Int(precioventabrutoD)) = 0.5 Then precioventabrutoD = Convert.ToDouble(precioventabrutoD) + 0.01
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(precioventabrutoD, Int(precioventabrutoD)) = 0.5 Then precioventabrutoD = Convert.ToDouble(precioventabrutoD) + 0.01
                         precioventabrutoD = Math.Round(precioventabrutoD, reportar_decimal)
                         precioventabruto = precioventabrutoD
                         precioventabruto = precioventabruto.Replace(".", "")
                         precioventabruto = precioventabruto.Replace(",", ".")
                         precioventanetoD = datadetalle.Rows(d).Item("precioventaneto") * porcentaje / 100
-                        If Decimal.Subtract(precioventanetoD, Int(precioventanetoD)) = 0.5 Then precioventanetoD = Convert.ToDouble(precioventanetoD) + 0.01
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(precioventanetoD, Int(precioventanetoD)) = 0.5 Then precioventanetoD = Convert.ToDouble(precioventanetoD) + 0.01
                         precioventanetoD = Math.Round(precioventanetoD, reportar_decimal)
                         precioventaneto = precioventanetoD
                         precioventaneto = precioventaneto.Replace(".", "")
                         precioventaneto = precioventaneto.Replace(",", ".")
                         precioventalistaD = datadetalle.Rows(d).Item("precioventalista") * porcentaje / 100
-                        If Decimal.Subtract(precioventalistaD, Int(precioventalistaD)) = 0.5 Then precioventalistaD = Convert.ToDouble(precioventalistaD) + 0.01
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(precioventalistaD, Int(precioventalistaD)) = 0.5 Then precioventalistaD = Convert.ToDouble(precioventalistaD) + 0.01
                         precioventalistaD = Math.Round(precioventalistaD, reportar_decimal)
                         precioventalista = precioventalistaD
                         precioventalista = precioventalista.Replace(".", "")
@@ -416,13 +417,13 @@ Public Class VentasActualizarUltimo
                         ' Costs use the same factor as prices, so apart from rounding the
                         ' cost-to-price ratio of each line is kept.
                         costopromedioD = datadetalle.Rows(d).Item("costopromedio") * porcentaje / 100
-                        If Decimal.Subtract(costopromedioD, Int(costopromedioD)) = 0.5 Then costopromedioD = Convert.ToDouble(costopromedioD) + 0.01
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(costopromedioD, Int(costopromedioD)) = 0.5 Then costopromedioD = Convert.ToDouble(costopromedioD) + 0.01
                         costopromedioD = Math.Round(costopromedioD, reportar_decimal)
                         costopromedio = costopromedioD
                         costopromedio = costopromedio.Replace(".", "")
                         costopromedio = costopromedio.Replace(",", ".")
                         costoultimoD = datadetalle.Rows(d).Item("costoultimo") * porcentaje / 100
-                        If Decimal.Subtract(costoultimoD, Int(costoultimoD)) = 0.5 Then costoultimoD = Convert.ToDouble(costoultimoD) + 0.01
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(costoultimoD, Int(costoultimoD)) = 0.5 Then costoultimoD = Convert.ToDouble(costoultimoD) + 0.01
                         costoultimoD = Math.Round(costoultimoD, reportar_decimal)
                         costoultimo = costoultimoD
                         costoultimo = costoultimo.Replace(".", "")
@@ -563,6 +564,7 @@ Public Class VentasActualizarUltimo
             MsgBox("Error" & vbCrLf & ex.Message)
             Return 0
         Finally
+            cnn2.Close()
             cnn.Close()
         End Try
     End Function
@@ -1051,7 +1053,7 @@ Public Class VentasActualizarUltimo
         Try
 
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
 
@@ -1072,7 +1074,7 @@ Public Class VentasActualizarUltimo
         Try
 
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
 
@@ -1483,7 +1485,7 @@ Public Class VentasActualizarUltimo
             da.Fill(dtDatosMaquina2)
         Catch ex As Exception
         Finally
-            ser.Cerrar(sqlc2)
+            cnn2.Close()
         End Try
 
         Return dtDatosMaquina2
@@ -1525,7 +1527,7 @@ Public Class VentasActualizarUltimo
 
     ''' <summary>
     ''' Lists delivery notes on the second database that are tied to a sale, belong to one branch
-    ''' and have no REMISIONDE row yet. FECHAENTREGA is compared with the bounds as dd/mm/yyyy text.
+    ''' and have no REMISIONDE row yet. The bounds are dd/mm/yyyy text, read as dates for the comparison.
     ''' </summary>
     Public Function DsRecorrerRemisionesAEnviar(ByVal fechainicio As String, ByVal fechafin As String, ByVal codsucursal As Long) As SqlClient.SqlDataReader
 
@@ -1533,8 +1535,8 @@ Public Class VentasActualizarUltimo
         sql = ""
         'ERA SOLO PARA REMISIONES PERO FACTURACION/REMISION PUEDEN SER PROBLEMAS DE CONCEPTOS
         sql = "SELECT ISNULL(R.CODREMISION,0) AS CODREMISION, ISNULL(R.CODCOMPROBANTE,0) AS CODCOMPROBANTE FROM REMISION R " & _
-        "WHERE CONVERT(VARCHAR,R.FECHAENTREGA,103) >= @fechainicio AND " & _
-        "CONVERT(VARCHAR,R.FECHAENTREGA,103) <= @fechafin" & _
+        "WHERE R.FECHAENTREGA >= CONVERT(DATETIME,@fechainicio,103) AND " & _
+        "R.FECHAENTREGA < DATEADD(DAY,1,CONVERT(DATETIME,@fechafin,103))" & _
          " AND R.CODSUCURSAL =" & codsucursal & vbCrLf & _
          " AND NOT EXISTS (SELECT 1 FROM REMISIONDE WHERE CODREMISION = R.CODREMISION)" & _
          " AND R.CODVENTA IS NOT NULL"
