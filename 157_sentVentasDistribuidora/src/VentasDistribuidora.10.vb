@@ -79,8 +79,11 @@ Partial Public Class VentasDistribuidora
 
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
     Public Function Extremos(ByVal codigo As Long) As DataTable
@@ -106,6 +109,7 @@ Partial Public Class VentasDistribuidora
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCompra_detalle)
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -129,8 +133,11 @@ Partial Public Class VentasDistribuidora
         da = New SqlDataAdapter(sql, cnn)
         da.SelectCommand.Parameters.AddWithValue("@SUCURSAL", codSucPertenece)
         dt = New DataTable
-        da.Fill(dt)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(dt)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return dt
     End Function
 
@@ -165,10 +172,10 @@ Partial Public Class VentasDistribuidora
             da = New SqlDataAdapter(sql, cnn)
             dt = New DataTable
             da.Fill(dt)
-            ser.Cerrar(cnn)
         Catch ex As Exception
             MsgBox(ex.ToString)
-
+        Finally
+            ser.Cerrar(cnn)
         End Try
 
         Return dt
@@ -182,6 +189,7 @@ Partial Public Class VentasDistribuidora
         sql = ""
         sql = " DECLARE @MENSAJE VARCHAR(200)  EXEC @MENSAJE = [DBO].[MINICARGA]  @CADENA, ''  SELECT @MENSAJE AS MENSAJE "
         Try
+            dr = Nothing
             cmd = New SqlCommand(sql, sqlc)
             cmd.Parameters.AddWithValue("@CADENA", cadena)
             dr = cmd.ExecuteReader
@@ -190,9 +198,10 @@ Partial Public Class VentasDistribuidora
             Return xmens
         Catch ex As SqlException
             MsgBox(ex.ToString)
+            Throw
         Finally
-            dr.Close()
-
+            If dr IsNot Nothing Then dr.Close()
+            ser.Cerrar(sqlc)
         End Try
     End Function
 
