@@ -88,7 +88,7 @@ ByVal NroTimbrado As String, ByVal numCaja As Long, ByVal vuelto As String, ByRe
                 "@NUMSUCURSAL AS CHAR(3), " & vbNewLine &
                 "@NROTIMBRADO AS CHAR(3) " & vbNewLine &
                 "SET @NUMSUCURSAL = @NUMSUCURSALPERTENECE" & vbNewLine &
-                "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS) " &
+                "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)) " &
                 "SET @CONDICION = 10 " & vbNewLine &
                 "SET @NROTIMBRADO = @NROTIMBRADOVENTA " & vbNewLine &
                 "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D " & vbNewLine &
@@ -96,6 +96,7 @@ ByVal NroTimbrado As String, ByVal numCaja As Long, ByVal vuelto As String, ByRe
                 "AND D.CODSUCURSAL = " & codSucursal & " " & vbNewLine &
                 "AND D.IP = @IP " & vbNewLine &
                 "AND D.CODCOMPROBANTE = " & codCompro & ") " & vbNewLine &
+                "IF @NUMORDEN IS NULL SET @NUMORDEN = 1 " & vbNewLine &
                 "WHILE @CONDICION = 10 " & vbNewLine &
                 "	BEGIN " & vbNewLine &
                 "       SET @NUMEROCOMPROBANTE1 = @NUMSUCURSAL + @NROTIMBRADO + REPLICATE('0', 7 - LEN(@NUMORDEN)) + RTRIM(@NUMORDEN) " & vbNewLine &
@@ -338,7 +339,7 @@ ByVal NroTimbrado As String, ByVal numCaja As Long, ByVal vuelto As String, ByRe
                 ' CODINGRESO is one more than the largest existing value. The receipt is stored
                 ' with TIPOINGRESO 0, and CAJAFACTURASCOBRADAS ties it to this sale.
                 sql = "DECLARE @CODIGO NUMERIC(18) " &
-                  "SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESO),0) + 1 FROM CAJAINGRESOS )" & vbNewLine &
+                  "SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESO),0) + 1 FROM CAJAINGRESOS WITH (UPDLOCK, HOLDLOCK))" & vbNewLine &
                   "INSERT INTO CAJAINGRESOS(CODINGRESO, TIPOINGRESO, CODUSUARIO, CODEMPRESA, " &
                   "NUMCAJA, CODMONEDA, COTIZACION1, COTIZACION2, VUELTO, FECINGRESO, FECGRA, " &
                   "OBSERVACION) " &
