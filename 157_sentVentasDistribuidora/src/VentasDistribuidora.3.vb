@@ -106,7 +106,7 @@ Partial Public Class VentasDistribuidora
                 & "@NUMSUCURSAL AS CHAR(3), " & vbCrLf _
                 & "@NROTIMBRADO AS CHAR(3) " & vbCrLf _
                 & "SET @NUMSUCURSAL = @pNumSucursal" & vbCrLf _
-                & "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS) " _
+                & "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)) " _
                 & "SET @CONDICION = 10 " & vbCrLf _
                 & "SET @NROTIMBRADO = @pIpMaquina " & vbCrLf _
                 & "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D " & vbCrLf _
@@ -347,7 +347,7 @@ Partial Public Class VentasDistribuidora
                 vuelto = vuelto.Replace(".", "")
                 vuelto = vuelto.Replace(",", ".")
                 sql = ""
-                sql = "DECLARE @CODIGO NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESO),0) + 1 FROM CAJAINGRESOS )" & vbNewLine _
+                sql = "DECLARE @CODIGO NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESO),0) + 1 FROM CAJAINGRESOS WITH (UPDLOCK, HOLDLOCK))" & vbNewLine _
                 & "INSERT INTO CAJAINGRESOS(CODINGRESO, TIPOINGRESO, CODUSUARIO, CODEMPRESA, NUMCAJA, CODMONEDA, COTIZACION1, COTIZACION2, VUELTO, FECINGRESO, FECGRA, OBSERVACION,CODTURNO) VALUES(" _
                 & "@CODIGO, 0, " & codUsuario & ", " & codEmpresa & ", " & numCaja & ", " & codMoneda & ", @pCotizacion1, @pCotizacion2, @pVuelto, '" & fechaVenta & "', GETDATE(), '',@pCodTurno) " & vbNewLine _
                 & "INSERT INTO CAJAFACTURASCOBRADAS(CODINGRESO, CODVENTA) VALUES(@CODIGO, " & codigo & ") " _
