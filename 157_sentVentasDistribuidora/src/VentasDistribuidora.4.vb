@@ -23,7 +23,7 @@ Partial Public Class VentasDistribuidora
 
         costo_promedio = 0
 
-        If codClienteprofesional = 0 Then
+        If Val(codClienteprofesional) = 0 Then
             codClienteprofesional = "NULL"
         End If
         Dim fecha As Date
@@ -34,7 +34,7 @@ Partial Public Class VentasDistribuidora
         comando.Connection = Me.cnn
         comando.Transaction = transaction
 
-        promedioComision = promedioComision.Replace(".", "")
+        promedioComision = If(promedioComision, "").Replace(".", "")
         promedioComision = promedioComision.Replace(",", ".")
 
         codsucursalpertenece = sentFuncion.Validar_Tabla("isnull(CODSUCURSALPERTENECE, 0)", "SUCURSAL", "CODSUCURSAL", codSucursal, codEmpresa)
@@ -54,13 +54,13 @@ Partial Public Class VentasDistribuidora
 @NUMSUCURSAL AS CHAR(3), 
 @NROTIMBRADO AS CHAR(3) 
 SET @NUMSUCURSAL = @PNUMSUCURSAL
-SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS) SET @CONDICION = 10 
+SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)) SET @CONDICION = 10 
 SET @NROTIMBRADO = @PNROTIMBRADO 
-SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D 
+SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D 
 WHERE D.CODEMPRESA = " & codEmpresa & " 
 AND D.CODSUCURSAL = " & codsucursalpertenece & " 
 AND D.IP = @PIP 
-AND D.CODCOMPROBANTE = " & codCompro & ") 
+AND D.CODCOMPROBANTE = " & codCompro & "), 1) 
 WHILE @CONDICION = 10 
 	BEGIN 
        SET @NUMEROCOMPROBANTE1 = @NUMSUCURSAL + @NROTIMBRADO + REPLICATE('0', 7 - LEN(@NUMORDEN)) + RTRIM(@NUMORDEN) 
@@ -81,13 +81,19 @@ WHILE @CONDICION = 10
 INSERT INTO VENTAS(CODVENTA, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCLIENTE, CODCOMPROBANTE, NUMVENTA, NUMVENTATIMBRADO, FECHAVENTA, PORCENTAJEDESCUENTO, CODVENDEDOR, TIPOVENTA, COTIZACION1, COTIZACION2, MODALIDADPAGO, TOTALEXENTA, TOTALGRAVADA, TOTALIVA, TOTALDESCUENTO, ESTADO, FECGRA, TIPOPRECIO, DIRENVIO, COMISIONPROFESIONAL, CODCLIENTEPROFESIONAL, CODRUTA, CODCONDICION, CODLISTA, CODCHOFER, PROMEDIOCOMISION, CODPEDIDO, ENTREGADO, CUOTAS) " &
 " VALUES (@CODVENTA, " & codMoneda & ", " & codUsuario & ", " & codEmpresa & ", " & codSucursal & ", " & codCliente & ", " & codComprobante & ", " &
 "@NUMEROCOMPROBANTE1, @NUMORDEN, " &
-"'" & fechaVenta & "', " & porcendescuento & ", " & codvendedor & ", " & tipoVenta & ", " & cotizacion1 & ", " & cotizacion2 & ", @PMODALIDAD, " & total_exenta & ", " & total_gravada & ", " & total_iva & ", " & total_descuento & ", " & estado & ", GETDATE(), " & tipoprecio & ", @PDIRENVIO, " & comisionprofesional & ", " & codClienteprofesional & ", " & codruta & ", " & codcondicion & ", " & codlista & ", " & codchofer & ", " & promedioComision & ", " & codPedido & ", " & entregado & ", " & cuotas & ") UPDATE DETPC SET ULTIMO =  @NUMORDEN WHERE IP = @PIP AND CODEMPRESA = " & codEmpresa & " AND CODSUCURSAL = " & codsucursalpertenece & " AND CODCOMPROBANTE = " & codCompro & " SELECT @CODVENTA AS CODIGO, @NUMEROCOMPROBANTE AS NUMERO "
+"'" & fechaVenta & "', @PPORCENDESCUENTO, " & codvendedor & ", @PTIPOVENTA, @PCOTIZACION1, @PCOTIZACION2, @PMODALIDAD, " & total_exenta & ", " & total_gravada & ", " & total_iva & ", @PTOTALDESCUENTO, " & estado & ", GETDATE(), " & tipoprecio & ", @PDIRENVIO, " & comisionprofesional & ", " & codClienteprofesional & ", " & codruta & ", " & codcondicion & ", " & codlista & ", " & codchofer & ", " & promedioComision & ", " & codPedido & ", " & entregado & ", @PCUOTAS) UPDATE DETPC SET ULTIMO =  @NUMORDEN WHERE IP = @PIP AND CODEMPRESA = " & codEmpresa & " AND CODSUCURSAL = " & codsucursalpertenece & " AND CODCOMPROBANTE = " & codCompro & " SELECT @CODVENTA AS CODIGO, @NUMEROCOMPROBANTE AS NUMERO "
             comando.CommandText = sql
             comando.Parameters.AddWithValue("@PNUMSUCURSAL", If(numSucursalPertenece, ""))
             comando.Parameters.AddWithValue("@PNROTIMBRADO", If(NroTimbrado, ""))
             comando.Parameters.AddWithValue("@PIP", If(codigo_ip, ""))
             comando.Parameters.AddWithValue("@PMODALIDAD", If(modalidad, ""))
             comando.Parameters.AddWithValue("@PDIRENVIO", If(direnvio, ""))
+            comando.Parameters.AddWithValue("@PPORCENDESCUENTO", If(porcendescuento, ""))
+            comando.Parameters.AddWithValue("@PTIPOVENTA", If(tipoVenta, ""))
+            comando.Parameters.AddWithValue("@PCOTIZACION1", If(cotizacion1, ""))
+            comando.Parameters.AddWithValue("@PCOTIZACION2", If(cotizacion2, ""))
+            comando.Parameters.AddWithValue("@PTOTALDESCUENTO", If(total_descuento, ""))
+            comando.Parameters.AddWithValue("@PCUOTAS", If(cuotas, ""))
             dr = comando.ExecuteReader
 
             If dr.HasRows = True Then
