@@ -113,6 +113,7 @@ Partial Public Class VentasDistribuidora
             transaction.Commit()
             Return True
         Catch ex As Exception
+            MsgBox(ex.ToString)
             Try
                 transaction.Rollback("Comprobanteventas")
 
