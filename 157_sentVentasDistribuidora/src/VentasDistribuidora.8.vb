@@ -172,7 +172,7 @@ Partial Public Class VentasDistribuidora
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(cnn)
         End Try
         Return valor
@@ -201,6 +201,7 @@ Partial Public Class VentasDistribuidora
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
         End Try
 
@@ -261,6 +262,7 @@ Partial Public Class VentasDistribuidora
             End Try
 
         Finally
+            If cnn IsNot Nothing AndAlso cnn.State <> ConnectionState.Closed Then ser.Cerrar(cnn)
         End Try
 
     End Function
@@ -286,7 +288,7 @@ Partial Public Class VentasDistribuidora
             ser.Cerrar(cnn)
             Return ds
         Catch ex As Exception
-
+            ser.Cerrar(cnn)
         Finally
         End Try
     End Function
@@ -480,6 +482,8 @@ Partial Public Class VentasDistribuidora
         End If
         Try
             cmd.CommandText = sql
+            cmd.CommandType = CommandType.Text
+            cmd.Parameters.Clear()
             cmd.Connection = sqlc
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDetalle)
