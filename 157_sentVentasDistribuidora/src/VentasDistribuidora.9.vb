@@ -138,13 +138,14 @@ Partial Public Class VentasDistribuidora
                 porcencomi = porcencomi.Replace(".", "")
                 porcencomi = porcencomi.Replace(",", ".")
                 sql = ""
-                ' The filter matches every line of the sale with this product, so a product on two
-                ' lines ends with the rate of the last row processed.
-                sql = "UPDATE VENTASDETALLE SET PORCENCOMI = @porcencomi WHERE CODVENTA = " & cod_venta & " AND CODPRODUCTO = @codproducto  "
+                ' The filter matches only this line of the sale (LINEANUMERO is the row's position
+                ' + 1, as the sale was saved), so a product on two lines keeps the rate of each line.
+                sql = "UPDATE VENTASDETALLE SET PORCENCOMI = @porcencomi WHERE CODVENTA = " & cod_venta & " AND CODPRODUCTO = @codproducto AND LINEANUMERO = @lineanumero "
                 cmd.CommandText = sql
                 cmd.Parameters.Clear()
                 cmd.Parameters.AddWithValue("@porcencomi", porcencomi)
                 cmd.Parameters.AddWithValue("@codproducto", detalles.Rows(i)("Codproducto"))
+                cmd.Parameters.AddWithValue("@lineanumero", i + 1)
                 cmd.ExecuteNonQuery()
             Next
             cmd.Parameters.Clear()
