@@ -81,7 +81,7 @@ Partial Public Class VentasDistribuidora
                 & "@NUMSUCURSAL AS CHAR(3), " & vbCrLf _
                 & "@NROTIMBRADO AS CHAR(3) " & vbCrLf _
                 & "SET @NUMSUCURSAL = @pNUMSUCURSAL" & vbCrLf _
-                & "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS) " _
+                & "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)) " _
                 & "SET @CONDICION = 10 " & vbCrLf _
                 & "SET @NROTIMBRADO = @pNROTIMBRADO " & vbCrLf _
                 & "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D " & vbCrLf _
@@ -355,7 +355,6 @@ Partial Public Class VentasDistribuidora
                     Return 0
                 End If
             End Try
-            MsgBox("Error" + vbCrLf + ex.Message)
             Return 0
         Finally
             ' Runs on every exit, including the early return for missing stock.
