@@ -503,7 +503,7 @@ Public Class MetasBI
                 sql = ""
                 sql = " SELECT MAX(CODTIPOGASTODET) AS maximo " & vbCrLf & _
                       " FROM TIPOGASTODET " & vbCrLf & _
-                      " WHERE NUMTIPOGASTODET = @NUMTIPOGASTODET AND CODEMPRESA = " & Codigo_De_Empresa & " "
+                      " WHERE NUMTIPOGASTODET = @NUMTIPOGASTODET AND CODEMPRESA = " & Codigo_De_Empresa & " AND CODTIPOGASTO = " & Codigo_De_TipoGasto & " "
 
                 Try
                     ' While the transaction is open, every command on this connection must carry
@@ -529,7 +529,7 @@ Public Class MetasBI
                 End Try
 
                 ' A code that is found only gets its description updated. Only a code with no
-                ' TIPOGASTODET row in this company is inserted, with the next CODTIPOGASTODET.
+                ' TIPOGASTODET row in this company and expense type is inserted, with the next CODTIPOGASTODET.
                 If Resultado = 0 Then
                     Auxiliar = sentFuncion.Maximo("CODTIPOGASTODET", "TIPOGASTODET") + 1
                     sql = ""
@@ -633,7 +633,7 @@ Public Class MetasBI
         ' reads as 0.
         sql = " SELECT " & vbCrLf & _
               " RTRIM(NUMTIPOGASTODET) AS NUMTIPOGASTODET, RTRIM(DESTIPOGASTODET) AS DESTIPOGASTODET, ISNULL(PREDETERMINADO, 0) AS PREDETERMINADO " & vbCrLf & _
-              " FROM TIPOGASTO " & vbCrLf & _
+              " FROM TIPOGASTODET " & vbCrLf & _
               "WHERE CODTIPOGASTODET = " & codigo_de_busqueda & " AND CODEMPRESA = " & codigo_empresa & " "
 
         da = New SqlClient.SqlDataAdapter(sql, cnn)
@@ -643,8 +643,8 @@ Public Class MetasBI
         Return ds
     End Function
     ''' <summary>
-    ''' The reader is returned open on the field cnn, and the caller must close it. The next method
-    ''' call on this instance replaces cnn.
+    ''' The reader is returned open on the field cnn, and the caller must close it. Closing it
+    ''' also closes cnn, since the command runs with CommandBehavior.CloseConnection.
     ''' </summary>
     Public Function DescripcionDet(ByVal Codigo_Anho As Integer, ByVal codigo_sucursal As Integer) As SqlClient.SqlDataReader
         cnn = New SqlClient.SqlConnection
@@ -668,7 +668,7 @@ Public Class MetasBI
 
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
         End Try
@@ -713,17 +713,18 @@ Public Class MetasBI
         resultado = sentFuncion.ExecuteScalar("SELECT CODSUCURSAL FROM SUCURSAL WHERE NUMSUCURSAL = '" & Replace(detalles.Rows(i)("CodSucursal").ToString, "'", "''") & "' ")
 
         sql = ""
-        ' The match does not filter on year, so a goal for this company, branch and month in any
-        ' year gives 'True'. The result comes back as the text 'True' or 'False'.
+        ' The match takes the year from the same first row, so only a goal for this company,
+        ' branch, month and year gives 'True'. The result comes back as the text 'True' or 'False'.
         sql = " SELECT CASE " & vbCrLf & _
-              " WHEN (SELECT COUNT(*) AS CANTIDAD FROM METAS_BI WHERE CODEMPRESA =  " & Codigo_Empresa & " AND CODSUCURSAL = @CODSUCURSAL AND MES = @MES) <= 0  THEN 'False' " & vbCrLf & _
-              " WHEN (SELECT COUNT(*) AS CANTIDAD FROM METAS_BI WHERE CODEMPRESA =  " & Codigo_Empresa & " AND CODSUCURSAL = @CODSUCURSAL AND MES = @MES) > 0  THEN 'True' " & vbCrLf & _
+              " WHEN (SELECT COUNT(*) AS CANTIDAD FROM METAS_BI WHERE CODEMPRESA =  " & Codigo_Empresa & " AND CODSUCURSAL = @CODSUCURSAL AND MES = @MES AND CODANHO = @CODANHO) <= 0  THEN 'False' " & vbCrLf & _
+              " WHEN (SELECT COUNT(*) AS CANTIDAD FROM METAS_BI WHERE CODEMPRESA =  " & Codigo_Empresa & " AND CODSUCURSAL = @CODSUCURSAL AND MES = @MES AND CODANHO = @CODANHO) > 0  THEN 'True' " & vbCrLf & _
               " END AS EXISTE "
 
         Try
             cmd.CommandText = sql
             cmd.Parameters.AddWithValue("@CODSUCURSAL", resultado)
             cmd.Parameters.AddWithValue("@MES", mes)
+            cmd.Parameters.AddWithValue("@CODANHO", detalles.Rows(i)("CodAnho"))
             cmd.ExecuteNonQuery()
             dr = cmd.ExecuteReader
             Try
