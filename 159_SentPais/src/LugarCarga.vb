@@ -33,7 +33,7 @@ Public Class LugarCarga
 			' The new key is one above the highest existing one, e.g. 7 gives 8, and an empty
 			' table gives 1.
 			sql = "DECLARE @CODIGO AS NUMERIC(18) " & _
-						"SET @CODIGO = (SELECT ISNULL(MAX(CODLUGARCARGA), 0) + 1 FROM LUGARCARGA) " & _
+						"SET @CODIGO = (SELECT ISNULL(MAX(CODLUGARCARGA), 0) + 1 FROM LUGARCARGA WITH (UPDLOCK, HOLDLOCK)) " & _
 						"INSERT INTO LUGARCARGA(CODLUGARCARGA, NUMLUGARCARGA, DESLUGARCARGA, CODUSUARIO, CODEMPRESA, FECGRA) " & _
 						"VALUES(@CODIGO, @NUMLUGARCARGA, @DESLUGARCARGA, " & CStr(codUsuario) & ", " & CStr(codEmpresa) & ", GETDATE() )"
 
