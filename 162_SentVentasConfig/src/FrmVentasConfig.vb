@@ -33,6 +33,7 @@ Public Class frmVentasConfig
         cmd.Connection = cnn
         cmd.Transaction = myTrans
 
+        Try
         Dim Max As Long
 
         'Para obtener maximo codigo de la entidad VentasConfig
@@ -61,7 +62,6 @@ Public Class frmVentasConfig
 
         ' The offer-date parameters were added above and these are added below. Named parameters
         ' make their order irrelevant.
-        Try
             sql = ""
             sql = "INSERT INTO VENTASCONFIG" & _
                   "(CODUSUARIO, CODEMPRESA,  CODCONFIG, VENCIMIENTOFACTURA, PORCIENTODESCUENTO, CONTROLLIMITE,  MODIFICAPRECIO, STOCKNEGATIVO, FECGRA, INICIOOFERTA, FINOFERTA, MIGRARCRM, CODINDICADORPRESENCIA, CODTIPOTRANSACCION) " & _
@@ -245,8 +245,11 @@ Public Class frmVentasConfig
         sql = "SELECT RTRIM(CodConfig) AS CodConfig FROM VentasConfig WHERE CodEmpresa = " & Codigo_De_Empresa & " ORDER BY CodConfig"
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
@@ -275,8 +278,11 @@ Public Class frmVentasConfig
         ' A Nothing code is sent as an empty string.
         da.SelectCommand.Parameters.AddWithValue("@CODCONFIG", If(Codigo_De_VentasConfig, ""))
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
