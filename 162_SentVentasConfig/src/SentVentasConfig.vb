@@ -483,14 +483,6 @@ Public Class SentVentasConfig
 
     Public Function ActualizarPorcInteres(ByVal codigoVentasConfig As Long, ByVal porcInteres As String, ByVal codEmpresa As Long, ByVal sucCodigo As Long, ByVal codUsuario As Long, ByVal dtDescripcion As DataTable) As Boolean
 
-        ser.Abrir(sqlc)
-
-        '### INICIALIZAR INSTRUCCIONES ###
-        myTrans = sqlc.BeginTransaction(IsolationLevel.ReadCommitted, "ActualizarVentasConfig")
-
-        cmd.Connection = sqlc
-        cmd.Transaction = myTrans
-
         ' Turns comma-decimal text with dot thousands into SQL decimal text, so "1.234,5" becomes
         ' "1234.5". A dot used as the decimal mark is dropped, so "2.5" becomes "25".
         Dim porcentajesInteresCred As String = porcInteres.Replace(".", "")
@@ -524,6 +516,14 @@ Public Class SentVentasConfig
         Else
             sStockNegativo = "Si"
         End If
+
+        ser.Abrir(sqlc)
+
+        '### INICIALIZAR INSTRUCCIONES ###
+        myTrans = sqlc.BeginTransaction(IsolationLevel.ReadCommitted, "ActualizarVentasConfig")
+
+        cmd.Connection = sqlc
+        cmd.Transaction = myTrans
 
         Try
 
