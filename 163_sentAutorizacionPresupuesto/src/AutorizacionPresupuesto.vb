@@ -57,7 +57,7 @@ Public Class AutorizacionPresupuesto
 
                 dbTrans.Rollback("presupuestoventas")
 
-            Catch ex2 As SqlException
+            Catch ex2 As Exception
 
                 If dbTrans.Connection IsNot Nothing Then
 
@@ -126,8 +126,8 @@ Public Class AutorizacionPresupuesto
     End Function
 
     ''' <summary>
-    ''' The reader is returned still open and this method never closes the connection, so the caller
-    ''' owns both. Returns Nothing if the query fails.
+    ''' The reader is returned still open and closing it also closes the connection, so the caller
+    ''' owns both. Returns Nothing if the query fails, after closing the connection.
     ''' </summary>
     Public Function drDetalle(ByVal codigo_presupuesto As Long, ByVal EmpCodigo As Long) As SqlDataReader
         ser = New BD.ABD()
@@ -148,9 +148,10 @@ Public Class AutorizacionPresupuesto
                 "WHERE V.CODPRESUPUESTO = " & codigo_presupuesto & " ORDER BY V.LINEANUMERO "
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader()
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch ex As Exception
+            ser.Cerrar(cnn)
             MsgBox(ex.ToString)
         Finally
 
