@@ -559,6 +559,8 @@ Public Class SentClientesIxmelix
             da.Fill(dtZona)
         Catch ex As Exception
 
+        Finally
+            ser.Cerrar(sqlc)
         End Try
 
         Return dtZona
@@ -588,7 +590,7 @@ Public Class SentClientesIxmelix
         Catch ex As Exception
 
         Finally
-            dr.Close()
+            If Not dr Is Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
 
@@ -615,6 +617,8 @@ Public Class SentClientesIxmelix
             da.Fill(dtContacto)
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            ser.Cerrar(sqlc)
         End Try
 
         Return dtContacto
@@ -637,6 +641,8 @@ Public Class SentClientesIxmelix
             da.Fill(dtDatos)
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            ser.Cerrar(sqlc)
         End Try
 
         Return dtDatos
@@ -652,9 +658,9 @@ Public Class SentClientesIxmelix
 
         ' The new code is obtained on the connection before the transaction is started below,
         ' rather than inside the INSERT batch as in Insertar.
-        Dim codigo As Long = sentFuncion.MaximoMas1("codcliente", "Clientes", cnn)
+        Dim codigo As Long = sentFuncion.MaximoMas1("codcliente", "ClientesIxmelix", cnn)
 
-        If codplancuenta = 0 Then
+        If Val(codplancuenta) = 0 Then
             codplancuenta = "NULL"
         End If
 
@@ -711,7 +717,7 @@ Public Class SentClientesIxmelix
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("ClientesInsertar")
-            Catch E As SqlClient.SqlException
+            Catch E As Exception
                 If Not myTrans.Connection Is Nothing Then
                     Return 0
                 End If
