@@ -101,15 +101,15 @@ Public Class Autorizacion
                 dr.Close()
             End Try
 
-            ' A first request from a terminal only creates its row. The flags are not consulted,
-            ' and every SOLICITA and AUTORIZA column starts at 0.
+            ' A first request from a terminal creates its row. Each SOLICITA column takes its
+            ' flag, and every AUTORIZA column starts at 0.
             If existe = 0 Then
                 sql = ""
                 sql = "INSERT INTO AUTORIZACION(IP, CODEMPRESA, CODSUCURSAL, CODCLIENTE, " & _
                       " USUFAC, TOTALFACTURA, AUTORIZAVENCIMIENTO, AUTORIZALIMITE, SOLICITAVENCIMIENTO, " & _
                       "SOLICITALIMITE, AUTORIZADESCUENTO, SOLICITADESCUENTO, DESCUENTO, TOTALDESCUENTO) " & _
                       "VALUES (" & codigo_ip & ", " & codigo_empresa & ", " & codigo_sucursal & ", " & codigo_cliente & ", " & _
-                      codigo_usuario & ", @total, 0, 0, 0, 0, 0, 0, 0, 0)"
+                      codigo_usuario & ", @total, 0, 0, " & If(autorizavencimiento, 1, 0) & ", " & If(autorizalimite, 1, 0) & ", 0, " & If(autorizadescuento, 1, 0) & ", 0, 0)"
                 ' total_factura must use a dot for decimals, e.g. "1500.50" gives 1500.50. A parse
                 ' failure lands in the Catch, which rolls back and returns False.
                 cmd.Parameters.AddWithValue("@total", Decimal.Parse(total_factura, System.Globalization.CultureInfo.InvariantCulture))
@@ -123,8 +123,8 @@ Public Class Autorizacion
                     cmd.Parameters.AddWithValue("@total", Decimal.Parse(total_factura, System.Globalization.CultureInfo.InvariantCulture))
                 End If
 
-                ' Each flag replaces sql rather than appending to it, so when several are True
-                ' only the last one runs. Discount wins over limit, and limit wins over overdue.
+                ' Each flag appends its UPDATE to sql, so when several are True every one of
+                ' them runs in the same batch.
                 If autorizavencimiento = True Then
                     sql = ""
                     sql = "UPDATE AUTORIZACION SET CODCLIENTE = " & codigo_cliente & ", " & _
@@ -133,15 +133,15 @@ Public Class Autorizacion
                 End If
 
                 If autorizalimite = True Then
-                    sql = ""
-                    sql = "UPDATE AUTORIZACION SET CODCLIENTE = " & codigo_cliente & ", " & _
+                    If autorizavencimiento = False Then sql = ""
+                    sql = sql & "UPDATE AUTORIZACION SET CODCLIENTE = " & codigo_cliente & ", " & _
                           "USUFAC = " & codigo_usuario & ", TOTALFACTURA = @total, AUTORIZALIMITE = 0, SOLICITALIMITE = 1 " & _
                           "WHERE IP = " & codigo_ip & " AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " "
                 End If
 
                 If autorizadescuento = True Then
-                    sql = ""
-                    sql = "UPDATE AUTORIZACION SET CODCLIENTE = " & codigo_cliente & ", " & _
+                    If autorizavencimiento = False And autorizalimite = False Then sql = ""
+                    sql = sql & "UPDATE AUTORIZACION SET CODCLIENTE = " & codigo_cliente & ", " & _
                           "USUFAC = " & codigo_usuario & ", TOTALFACTURA = @total, DESCUENTO = 0, " & _
                           "autorizadescuento = 0, SOLICITAdescuento = 1 " & _
                           "WHERE IP = " & codigo_ip & " AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " "
@@ -828,8 +828,11 @@ Public Class Autorizacion
         ' Nothing would leave @ip without a value, so it is replaced by an empty string.
         da.SelectCommand.Parameters.AddWithValue("@ip", If(Codigo_De_Pc, ""))
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
     ''' <summary>
@@ -886,8 +889,11 @@ Public Class Autorizacion
 
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
@@ -925,8 +931,11 @@ Public Class Autorizacion
         da = New SqlDataAdapter(sql, cnn)
         da.SelectCommand.Parameters.AddWithValue("@ip", If(Codigo_De_Pc, ""))
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
@@ -992,7 +1001,7 @@ Public Class Autorizacion
         Catch
             Return 0
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(cnn)
         End Try
     End Function
