@@ -140,6 +140,7 @@ Public Class SentRangoComprobanteDetalle
                 ser.Cerrar(sqlc)
             End Try
         Finally
+            If sqlc.State <> ConnectionState.Closed Then ser.Cerrar(sqlc)
         End Try
 
     End Function
@@ -386,6 +387,7 @@ Public Class SentRangoComprobanteDetalle
                 ser.Cerrar(sqlc)
             End Try
         Finally
+            If sqlc.State <> ConnectionState.Closed Then ser.Cerrar(sqlc)
         End Try
 
     End Function
@@ -418,6 +420,7 @@ Public Class SentRangoComprobanteDetalle
                 ser.Cerrar(sqlc)
             End Try
         Finally
+            If sqlc.State <> ConnectionState.Closed Then ser.Cerrar(sqlc)
         End Try
 
     End Function
@@ -507,6 +510,7 @@ Public Class SentRangoComprobanteDetalle
                 ser.Cerrar(sqlc)
             End Try
         Finally
+            If sqlc.State <> ConnectionState.Closed Then ser.Cerrar(sqlc)
         End Try
 
     End Function
