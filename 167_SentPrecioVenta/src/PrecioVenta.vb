@@ -448,8 +448,9 @@ Public Class PrecioVenta
         ' The percentage is passed as a string and compared against PORCENCOMISION after SQL
         ' Server's implicit conversion.
         cmd.Parameters.AddWithValue("@porcencomision", Codigo_porcencomision)
-        dr = cmd.ExecuteReader
+        dr = Nothing
         Try
+            dr = cmd.ExecuteReader
             dr.Read()
             If dr.Item("Existe") = "True" Then
                 Return True
@@ -458,7 +459,7 @@ Public Class PrecioVenta
         Catch ex As Exception
 
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(cnn)
         End Try
     End Function
