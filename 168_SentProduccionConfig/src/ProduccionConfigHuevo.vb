@@ -128,8 +128,8 @@ Public Class ProduccionConfigHuevo
             myTrans.Commit()
             Return True
         Catch ex As Exception
-            ' Here the error is shown before the rollback is tried. Eliminar and EliminarTodo show
-            ' nothing.
+            ' Here the error is shown before the rollback is tried. Eliminar shows it after the
+            ' rollback and EliminarTodo shows nothing.
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("ModificarProduccionConfig")
@@ -173,6 +173,7 @@ Public Class ProduccionConfigHuevo
                     Return False
                 End If
             End Try
+            MsgBox(ex.ToString)
             Return False
         Finally
             ser.Cerrar(sqlc)
@@ -222,9 +223,10 @@ Public Class ProduccionConfigHuevo
             cmd.Connection = sqlc
             cmd.CommandText = sql
             da = New SqlDataAdapter(cmd)
-            ' Errors are dropped here, so a failed query returns the emptied table.
+            ' On error the message is shown and the emptied table is returned.
             da.Fill(dtCodigo)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
