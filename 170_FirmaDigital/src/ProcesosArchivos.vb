@@ -89,12 +89,15 @@ Public Class ProcesosArchivos
             ' "recibo1.pdf" becomes "recibo1_Firmado.pdf". A name shorter than four characters
             ' throws and ends up in the Catch.
             ReciboFirmado = ReciboSinFirma.Substring(0, ReciboSinFirma.Length - 4) & "_Firmado.pdf"
-            ' ReciboSinFirma is set before the export. If the export fails, it holds the new path
-            ' while ReciboFirmado keeps its previous value.
+            ' ReciboSinFirma is set before the export. If the export fails, both paths are cleared
+            ' so a later signing does not use a missing or stale file.
             Console.WriteLine("Informe exportado exitosamente en: " & ReciboSinFirma)
         Catch ex As System.Exception
             ' Manejar errores aquí
             Console.WriteLine("Error al exportar el informe: " & ex.Message)
+            Me.ReciboSinFirma = Nothing
+            Me.ReciboFirmado = Nothing
+            MsgBox("Error al exportar el informe: " & ex.Message)
         End Try
     End Sub
 
@@ -184,7 +187,7 @@ CERTIFICADO = @CERTIFICADO, PASSWORD = @PASSWORD, FECGRA = GETDATE() WHERE CODEM
                                 ' be gone. Its error is shown only while the transaction still has
                                 ' a connection.
                                 Try
-                                    tran.Rollback("GuardarCertificado")
+                                    If tran IsNot Nothing Then tran.Rollback("GuardarCertificado")
                                 Catch ex2 As System.Data.SqlClient.SqlException
                                     If tran.Connection IsNot Nothing Then
                                         MsgBox("Error" & vbCrLf & ex2.Message)
