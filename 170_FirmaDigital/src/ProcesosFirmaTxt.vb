@@ -26,9 +26,9 @@ Public Class ProcesosFirmaTxt
     Public Function Encriptar(cadenaAEncriptar As String) As String
         Dim store As New Pkcs12Store
         Try
-            Dim stream As Stream = New FileStream(_CertArchivo, FileMode.Open, FileAccess.Read)
-            store.Load(stream, _CertContrasenia.ToCharArray)
-            stream.Close()
+            Using stream As Stream = New FileStream(_CertArchivo, FileMode.Open, FileAccess.Read)
+                store.Load(stream, _CertContrasenia.ToCharArray)
+            End Using
 
             Dim msg As Byte() = System.Text.Encoding.UTF8.GetBytes(cadenaAEncriptar)
             ' An unknown alias or an entry with no key makes GetKey return null, and the call
@@ -55,9 +55,9 @@ Public Class ProcesosFirmaTxt
     Public Function Desencriptar(cadenaEncriptada As String) As String
         Dim store As New Pkcs12Store
         Try
-            Dim stream As Stream = New FileStream(_CertArchivo, FileMode.Open, FileAccess.Read)
-            store.Load(stream, _CertContrasenia.ToCharArray)
-            stream.Close()
+            Using stream As Stream = New FileStream(_CertArchivo, FileMode.Open, FileAccess.Read)
+                store.Load(stream, _CertContrasenia.ToCharArray)
+            End Using
 
             Dim msg As Byte() = System.Convert.FromBase64String(cadenaEncriptada)
             Dim asimetricaLlavePublica = store.GetCertificate(_CertAlias).Certificate.GetPublicKey()
@@ -83,9 +83,9 @@ Public Class ProcesosFirmaTxt
     Public Function Firmar(cadenaAFirmar As String) As String
         Dim store As New Pkcs12Store
         Try
-            Dim stream As Stream = New FileStream(_CertArchivo, FileMode.Open, FileAccess.Read)
-            store.Load(stream, _CertContrasenia.ToCharArray)
-            stream.Close()
+            Using stream As Stream = New FileStream(_CertArchivo, FileMode.Open, FileAccess.Read)
+                store.Load(stream, _CertContrasenia.ToCharArray)
+            End Using
 
             Dim msg As Byte() = System.Text.Encoding.UTF8.GetBytes(cadenaAFirmar)
             Dim asimetricaLlavePrivada As Org.BouncyCastle.Crypto.AsymmetricKeyParameter = store.GetKey(_CertAlias).Key
@@ -115,9 +115,9 @@ Public Class ProcesosFirmaTxt
         ' line endings, returns False.
         Dim store As New Pkcs12Store
         Try
-            Dim stream As Stream = New FileStream(_CertArchivo, FileMode.Open, FileAccess.Read)
-            store.Load(stream, _CertContrasenia.ToCharArray)
-            stream.Close()
+            Using stream As Stream = New FileStream(_CertArchivo, FileMode.Open, FileAccess.Read)
+                store.Load(stream, _CertContrasenia.ToCharArray)
+            End Using
 
             Dim asimetricaLlavePublica = store.GetCertificate(_CertAlias).Certificate.GetPublicKey()
             Dim rsaParams As New Org.BouncyCastle.Crypto.Parameters.RsaKeyParameters(asimetricaLlavePublica.IsPrivate, DirectCast(asimetricaLlavePublica, Org.BouncyCastle.Crypto.Parameters.RsaKeyParameters).Modulus, DirectCast(asimetricaLlavePublica, Org.BouncyCastle.Crypto.Parameters.RsaKeyParameters).Exponent)
@@ -148,9 +148,9 @@ Public Class ProcesosFirmaTxt
         Dim strRet As String = ""
         Dim tieneLlavePrivada As String
         Try
-            Dim stream As Stream = New FileStream(_CertArchivo, FileMode.Open, FileAccess.Read)
-            store.Load(stream, _CertContrasenia.ToCharArray)
-            stream.Close()
+            Using stream As Stream = New FileStream(_CertArchivo, FileMode.Open, FileAccess.Read)
+                store.Load(stream, _CertContrasenia.ToCharArray)
+            End Using
             For Each certAliasStr In store.Aliases
                 If store.IsKeyEntry(certAliasStr) Then
                     ' An entry holding only a certificate reports "No". An empty store returns "",
