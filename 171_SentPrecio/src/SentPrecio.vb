@@ -89,7 +89,8 @@ Public Class SentPrecio
                   "CODPRODUCTO=" & codproducto & " AND" & _
                   " CODTIPOCLIENTE=" & codtipocliente & " AND" & _
                   " CODPRIORIDAD = " & codprioridad & " AND" & _
-                  " CODMONEDA = " & codmoneda & " "
+                  " CODMONEDA = " & codmoneda & " AND" & _
+                  " CODEMPRESA=" & codempresa & " "
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
             myTrans.Commit()
@@ -118,8 +119,11 @@ Public Class SentPrecio
         sql = "SELECT CODPRODUCTO FROM PRECIO WHERE CODEMPRESA = " & empcodigo & ""
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
@@ -141,8 +145,11 @@ Public Class SentPrecio
                                 " PRECIOPRIORIDAD PP, PRODUCTOS PO" & _
                                 " WHERE " & varwhere & " ", cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
@@ -166,8 +173,11 @@ Public Class SentPrecio
                                 "PR.CODSUCURSAL = S.CODSUCURSAL AND " & _
                                 "PR.CODPRIORIDAD = PP.CODPRIORIDAD", cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
@@ -186,14 +196,15 @@ Public Class SentPrecio
         cmd.Parameters.AddWithValue("@valor3", If(variable_text3, ""))
         cmd.Parameters.AddWithValue("@valor5", If(variable_text5, ""))
         cmd.Parameters.AddWithValue("@codempresa", codigo_empresa.ToString())
-        dr = cmd.ExecuteReader()
+        dr = Nothing
         Try
+            dr = cmd.ExecuteReader()
             dr.Read()
             Return dr("maximo")
         Catch
             Return 0
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(cnn)
         End Try
     End Function
