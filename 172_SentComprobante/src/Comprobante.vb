@@ -37,7 +37,7 @@ Public Class Comprobante
 
         ' This runs after the -1 mapping, so a voucher that is not for sales always stores payment
         ' mode 0, even when -1 was passed; Ventas is compared as a number here.
-        If Ventas = 0 Then
+        If Val(Ventas) = 0 Then
             modalidadpago = 0
         End If
 
@@ -165,13 +165,13 @@ Public Class Comprobante
         End If
 
         cnn = New SqlClient.SqlConnection
-        cnn = ser.Abrir
         b = DateTime.Parse(Now, formato)
         strFecha = CStr(b)
 
         ' A zero account or SET code is stored as NULL.
-        If codPlancuenta = 0 Then codPlancuenta = "Null"
+        If Val(codPlancuenta) = 0 Then codPlancuenta = "Null"
         If Val((codTipoSEt).Trim) = "0" Then codTipoSEt = "NULL"
+        cnn = ser.Abrir
         Try
             sql = ""
             ' Company and voucher number are not updated; they keep the values set when the row
@@ -213,8 +213,11 @@ Public Class Comprobante
         da = New SqlDataAdapter
         da = New SqlDataAdapter("SELECT CODCOMPROBANTE FROM TIPOCOMPROBANTE WHERE CODEMPRESA = " & cod_empresa & "", cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
     Public Function DsRecorrerDescripcion(ByVal codigo_de_busqueda As Long, ByVal codigo_empresa As Long) As DataSet
