@@ -39,7 +39,7 @@ Public Class Formula
             ' The new code is the highest existing CODFORMULA plus one, or 1 on an empty table. It
             ' is computed inside the same batch as the insert, and the trailing SELECT hands it
             ' back.
-            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODFORMULA), 0) + 1 FROM PRODUCCIONFORMULA) " & _
+            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODFORMULA), 0) + 1 FROM PRODUCCIONFORMULA WITH (UPDLOCK, HOLDLOCK)) " & _
                   "INSERT INTO PRODUCCIONFORMULA(CODFORMULA, CODUSUARIO, CODEMPRESA, CODPRODUCTO, FECHAFORMULA, RENDIMIENTO, ESTADO, " & _
                   "FECGRA, CODMONEDA, COTIZACION1, COTIZACION2) " & _
                   "VALUES(@CODIGO, " & codUsuario & ", " & codEmpresa & ", " & codProducto & ", @FECHAFORMULA, @RENDIMIENTO, " & estado & ", " & _
@@ -271,9 +271,9 @@ Public Class Formula
     End Function
 
     Public Function DsRecorrerDetalle(ByVal codigo As Long) As DataTable
-        ' This fills the same table DsRecorrerDescripcion returns. Clearing rows keeps the
-        ' columns, so columns left from the other query come back as nulls.
-        dtDescripcion.Rows.Clear()
+        ' This fills a new table on every call, separate from the one DsRecorrerDescripcion
+        ' returns.
+        Dim dtDetalle As New DataTable("DETALLE")
 
         Call ser.Abrir(sqlc)
 
@@ -291,13 +291,13 @@ Public Class Formula
             cmd.Connection = sqlc
             cmd.CommandText = sql
             da = New SqlDataAdapter(cmd)
-            da.Fill(dtDescripcion)
+            da.Fill(dtDetalle)
         Catch ex As Exception
         Finally
             Call ser.Cerrar(sqlc)
         End Try
 
-        Return dtDescripcion
+        Return dtDetalle
     End Function
 
     Public Function ProductoDatos(ByVal codigoProducto As Long) As DataTable
