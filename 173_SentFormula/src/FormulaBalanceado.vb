@@ -16,6 +16,7 @@ Public Class FormulaBalanceado
     Dim sql As String
     Dim dtCodigo As New DataTable("CODIGO")
     Dim dtDescripcion As New DataTable("DESCRIPCION")
+    Dim dtDetalle As New DataTable("DETALLE")
     Dim dtProducto As New DataTable("PRODUCTO")
     Dim dr As SqlClient.SqlDataReader
     Dim da As SqlClient.SqlDataAdapter
@@ -34,7 +35,7 @@ Public Class FormulaBalanceado
             sql = ""
             ' The new code is the highest existing CODFORMULA plus one, or 1 when the table is
             ' empty. The final SELECT returns it so the detail lines can use it.
-            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODFORMULA), 0) + 1 FROM PRODUCCIONFORMULA) " & _
+            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODFORMULA), 0) + 1 FROM PRODUCCIONFORMULA WITH (UPDLOCK, HOLDLOCK)) " & _
             "INSERT INTO PRODUCCIONFORMULA(CODFORMULA, CODUSUARIO, CODEMPRESA, CODPRODUCTO, FECHAFORMULA, RENDIMIENTO, ESTADO, FECGRA, CODMONEDA, COTIZACION1, COTIZACION2) " & _
             "VALUES(@CODIGO, " & codUsuario & ", " & codEmpresa & ", " & codProducto & ", @FECHAFORMULA, @RENDIMIENTO, " & estado & ", GETDATE(), " & codMoneda & ", @COTIZACION1, @COTIZACION2)" & _
             "SELECT @CODIGO AS CODFORMULA"
@@ -234,9 +235,9 @@ Public Class FormulaBalanceado
         Return dtDescripcion
     End Function
     Public Function DsRecorrerDetalle(ByVal codigo As Int64) As DataTable
-        ' This fills the same table object that DsRecorrerDescripcion returns, so a table obtained
-        ' from that call is replaced by these line rows.
-        dtDescripcion.Rows.Clear()
+        ' This fills its own table, separate from the one that DsRecorrerDescripcion returns, so a
+        ' table obtained from that call keeps its rows.
+        dtDetalle.Rows.Clear()
         ser.Abrir(sqlc)
         sql = ""
         sql = "SELECT " & _
@@ -250,13 +251,13 @@ Public Class FormulaBalanceado
             cmd.Connection = sqlc
             cmd.CommandText = sql
             da = New SqlClient.SqlDataAdapter(cmd)
-            da.Fill(dtDescripcion)
+            da.Fill(dtDetalle)
         Catch ex As Exception
 
         Finally
             ser.Cerrar(sqlc)
         End Try
-        Return dtDescripcion
+        Return dtDetalle
     End Function
     Public Function ProductoDatos(ByVal codigoProducto As Int64) As DataTable
         ser.Abrir(sqlc)
