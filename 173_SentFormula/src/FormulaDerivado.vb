@@ -22,6 +22,7 @@ Public Class FormulaDerivado
     Private da As SqlDataAdapter
     Private i As Integer
     Private cantidad As String
+    Private errorDetalle As Boolean
 
     Public Function Insertar(ByVal numFormula As String, ByVal codProducto As Long, ByVal fechaFormula As String, ByVal rendimiento As String, ByVal estado As Byte, _
                              ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal detalle As DataTable, _
@@ -310,6 +311,7 @@ Public Class FormulaDerivado
               " WHERE PFD.CODFORMULA = " & codigo & " " & _
               " ORDER BY PFD.CODLINEA"
 
+        errorDetalle = False
         Try
             cmd.Connection = sqlc
             cmd.CommandText = sql
@@ -317,7 +319,7 @@ Public Class FormulaDerivado
             da.Fill(dtDescripcion)
 
         Catch ex As Exception
-
+            errorDetalle = True
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -497,6 +499,7 @@ Public Class FormulaDerivado
                 ' The returned table is not used. The comparison below reads dtDescripcion, which
                 ' this call has just refilled.
                 DsRecorrerDetalle(codigoFormula)
+                If errorDetalle Then Return False
 
                 If dtdetalle.Rows.Count = dtDescripcion.Rows.Count Then
 
@@ -522,6 +525,7 @@ Public Class FormulaDerivado
                     codigoFormula = funcion.Descripcion_Tabla("CODFORMULA", "PRODUCCIONDERIVADOFORMULA", "NUMFORMULA", coincidencia1 & "/" & i, CodEmpresa)
                     If codigoFormula <> "0" Then
                         DsRecorrerDetalle(codigoFormula)
+                        If errorDetalle Then Return False
                         If dtdetalle.Rows.Count = dtDescripcion.Rows.Count Then
 
                             For j As Integer = 0 To dtdetalle.Rows.Count - 1
