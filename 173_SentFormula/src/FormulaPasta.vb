@@ -22,6 +22,7 @@ Public Class FormulaPasta
     Dim da As SqlDataAdapter
     Dim i As Integer
     Dim cantidad As String
+    Dim errorDetalle As Boolean
     Public Function Insertar(ByVal numFormula As String, ByVal codProducto As Long, _
         ByVal fechaFormula As String, ByVal rendimiento As String, ByVal estado As Byte, _
         ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal detalle As DataTable, _
@@ -272,12 +273,14 @@ Public Class FormulaPasta
             "FROM PRODUCCIONPASTAFORMULADETALLE PFD INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = PFD.CODPRODUCTO  " & _
             "WHERE PFD.CODFORMULA = " & codigo & "  ORDER BY PFD.CODLINEA"
 
+        errorDetalle = False
         Try
             cmd.Connection = sqlc
             cmd.CommandText = sql
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
+            errorDetalle = True
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -430,6 +433,7 @@ Public Class FormulaPasta
             ' A result of "0" is treated as no formula with that number.
             If bandera1 <> "0" Then
                 DsRecorrerDetalle(CLng(bandera1))
+                If errorDetalle Then Return False
                 ' Only lists of equal length are compared, position by position and by product
                 ' code only. Quantities are ignored, and the same products in another order do not
                 ' count as a match. Two empty lists leave existe at "0".
@@ -454,6 +458,7 @@ Public Class FormulaPasta
                     bandera2 = funcion.Descripcion_Tabla("CODFORMULA", "PRODUCCIONPASTAFORMULA", "NUMFORMULA", numformula1 & "/" & k, CodEmpresa)
                     If bandera2 <> "0" Then
                         DsRecorrerDetalle(CLng(bandera2))
+                        If errorDetalle Then Return False
                         If dtdetalle.Rows.Count = dtDescripcion.Rows.Count Then
                             For i As Integer = 0 To dtdetalle.Rows.Count - 1
                                 If dtdetalle.Rows(i)("CodProducto") <> dtDescripcion.Rows(i)("CODPRODUCTO") Then
