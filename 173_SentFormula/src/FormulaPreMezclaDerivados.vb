@@ -19,6 +19,8 @@ Public Class FormulaPreMezclaDerivados
     Private dtCodigo As New DataTable("CODIGO")
     Private dtDescripcion As New DataTable("DESCRIPCION")
     Private dtProducto As New DataTable("PRODUCTO")
+    Private dtDetalleFormula As New DataTable("DETALLEFORMULA")
+    Private errorDetalle As Boolean
 
     Dim dtListaMateriaPrima As New DataTable("dtListaMateriaPrima")
 
@@ -46,7 +48,7 @@ Public Class FormulaPreMezclaDerivados
 
             ' CODFORMULA is computed as MAX + 1 inside the transaction and returned by the
             ' trailing SELECT. An empty table yields 1.
-            sql = "" : sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODFORMULA), 0) + 1 FROM PRODUCCIONPREMEZCLAFORMULA) " & _
+            sql = "" : sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODFORMULA), 0) + 1 FROM PRODUCCIONPREMEZCLAFORMULA WITH (UPDLOCK, HOLDLOCK)) " & _
             "INSERT INTO PRODUCCIONPREMEZCLAFORMULA(CODFORMULA, NUMFORMULA, CODUSUARIO, CODEMPRESA, CODPRODUCTO, FECHAFORMULA, RENDIMIENTO, ESTADO, FECGRA, CODMONEDA, COTIZACION1, COTIZACION2) " & _
             "VALUES(@CODIGO, @NUMFORMULA, " & codUsuario & ", " & codEmpresa & ", " & codProducto & ", @FECHAFORMULA, @RENDIMIENTO, " & estado & ", GETDATE(), " & codMoneda & ", @COTIZACION1, @COTIZACION2)SELECT @CODIGO AS CODFORMULA"
             cmd.CommandText = sql
@@ -279,9 +281,9 @@ Public Class FormulaPreMezclaDerivados
     End Function
 
     Public Function DsRecorrerDetalle(ByVal codigo As Long) As DataTable
-        ' This fills the same dtDescripcion instance that DsRecorrerDescripcion returns, so each
-        ' call overwrites rows an earlier caller still holds.
-        dtDescripcion.Rows.Clear()
+        ' This fills its own dtDetalleFormula table, so the table that DsRecorrerDescripcion
+        ' returns keeps its rows.
+        dtDetalleFormula.Rows.Clear()
         ser.Abrir(sqlc)
 
         sql = "" : sql = "SELECT PFD.CODLINEA, " & _
@@ -290,19 +292,20 @@ Public Class FormulaPreMezclaDerivados
         " FROM PRODUCCIONPREMEZCLAFORMULADETALLE PFD INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = PFD.CODPRODUCTO " & _
         " WHERE PFD.CODFORMULA = " & codigo & " " & _
         " ORDER BY PFD.CODLINEA"
+        errorDetalle = False
         Try
             cmd.Connection = sqlc
             cmd.CommandText = sql
 
             da = New SqlDataAdapter(cmd)
-            da.Fill(dtDescripcion)
+            da.Fill(dtDetalleFormula)
 
         Catch ex As Exception
-
+            errorDetalle = True
         Finally
             ser.Cerrar(sqlc)
         End Try
-        Return dtDescripcion
+        Return dtDetalleFormula
     End Function
 
     Public Function ProductoDatos(ByVal codigoProducto As Long) As DataTable
@@ -454,15 +457,16 @@ Public Class FormulaPreMezclaDerivados
             Result = funcion.Descripcion_Tabla("CODFORMULA", "PRODUCCIONPREMEZCLAFORMULA", "NUMFORMULA", nro_Formula, CodEmpresa)
 
             If Result <> "0" Then
-                ' DsRecorrerDetalle fills dtDescripcion, which is why the comparison below reads
+                ' DsRecorrerDetalle fills dtDetalleFormula, which is why the comparison below reads
                 ' that table.
                 DsRecorrerDetalle(Result)
+                If errorDetalle Then Return False
 
                 ' Lists are compared by position. The same products in another order count as
                 ' different, and a count mismatch leaves respuesta2 as it was.
-                If dtdetalle.Rows.Count = dtDescripcion.Rows.Count Then
+                If dtdetalle.Rows.Count = dtDetalleFormula.Rows.Count Then
                     For Y As Integer = 0 To dtdetalle.Rows.Count - 1
-                        If dtdetalle.Rows(Y)("CodProducto") <> dtDescripcion.Rows(Y)("CODPRODUCTO") Then
+                        If dtdetalle.Rows(Y)("CodProducto") <> dtDetalleFormula.Rows(Y)("CODPRODUCTO") Then
                             respuesta2 = 0
                             Exit For
                         Else
@@ -478,10 +482,11 @@ Public Class FormulaPreMezclaDerivados
                     Result2 = funcion.Descripcion_Tabla("CODFORMULA", "PRODUCCIONPREMEZCLAFORMULA", "NUMFORMULA", nro_Formula & "/" & CStr(Z), CodEmpresa)
                     If Result2 <> "0" Then
                         DsRecorrerDetalle(Result2)
+                        If errorDetalle Then Return False
 
-                        If dtdetalle.Rows.Count = dtDescripcion.Rows.Count Then
+                        If dtdetalle.Rows.Count = dtDetalleFormula.Rows.Count Then
                             For Y As Integer = 0 To dtdetalle.Rows.Count - 1
-                                If dtdetalle.Rows(Y)("CodProducto") <> dtDescripcion.Rows(Y)("CODPRODUCTO") Then
+                                If dtdetalle.Rows(Y)("CodProducto") <> dtDetalleFormula.Rows(Y)("CODPRODUCTO") Then
                                     respuesta2 = 0
                                     Exit For
                                 Else
@@ -490,6 +495,7 @@ Public Class FormulaPreMezclaDerivados
                             Next
                         End If
                     End If
+                    If respuesta2 = 1 Then Exit For
                 Next
             End If
 
