@@ -41,7 +41,7 @@ Public Class FormulaReceta
             ' The new code is the highest CODRECETA plus one (1 when the table is empty), read
             ' inside the transaction and returned by the trailing SELECT so the lines can use it.
             sql = "DECLARE @CODIGO AS NUMERIC(18) " & _
-            "SET @CODIGO = (SELECT ISNULL(MAX(CODRECETA), 0) + 1 FROM PRODUCCIONRECETA) " & _
+            "SET @CODIGO = (SELECT ISNULL(MAX(CODRECETA), 0) + 1 FROM PRODUCCIONRECETA WITH (UPDLOCK, HOLDLOCK)) " & _
             "INSERT INTO PRODUCCIONRECETA(CODRECETA, NUMRECETA, CODUSUARIO, CODEMPRESA, " & _
             "CODPRODUCTO, FECHARECETA, RENDIMIENTO, ESTADO, FECGRA, CODMONEDA, COTIZACION1, COTIZACION2) " & _
             "VALUES(@CODIGO, @NUMRECETA, " & codUsuario & ", " & codEmpresa & ", " & codProducto & ", @FECHARECETA, " & _
