@@ -114,7 +114,7 @@ Public Class formula
                     ' The name must match the one given to BeginTransaction. Errors are not
                     ' rethrown, so callers only see False.
                     myTrans.Rollback("InsertarFormula")
-                Catch ex As SqlException
+                Catch ex As Exception
                     If Not myTrans.Connection Is Nothing Then
                         Return False
                     End If
@@ -348,6 +348,7 @@ Public Class formula
                         cmm.ExecuteNonQuery()
                     End If
 
+                    cont = 0
                     Dim i As Integer
                     For i = 0 To detalles.Rows.Count - 1
                         cont = cont + 1
@@ -508,11 +509,11 @@ Public Class formula
             " FROM PRODUCTOS P, UNIDADMEDIDA UM " & _
             " WHERE P.CODMEDIDA = UM.CODMEDIDA And P.CODPRODUCTO = " & Codigo_Producto & " And P.CODEMPRESA = " & Codigo_Empresa & "  "
 
-        ' Returns an open reader. Closing it does not close cnn, because the command is not
+        ' Returns an open reader. Closing it also closes cnn, because the command is
         ' run with CommandBehavior.CloseConnection.
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
         End Try
@@ -530,7 +531,7 @@ Public Class formula
 
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
         End Try
