@@ -156,8 +156,11 @@ Public Class Responsable
 
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
         Return ds
     End Function
@@ -181,8 +184,11 @@ Public Class Responsable
         ' digits by CStr.
         da.SelectCommand.Parameters.AddWithValue("@NumResponsable", If(Codigo_De_Responsable, ""))
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
         Return ds
     End Function
