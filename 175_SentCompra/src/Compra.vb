@@ -1117,9 +1117,9 @@ Public Class Compra
         DsRecorrerDescripcion = ds
     End Function
     ''' <summary>
-    ''' Returns an open reader on the shared cnn field. Closing the reader does not close that
-    ''' connection, since CommandBehavior.CloseConnection is not passed. On an exception the
-    ''' function returns Nothing. Lines come back in LINEANUMERO order, and the inner joins leave
+    ''' Returns an open reader on the shared cnn field. Closing the reader also closes that
+    ''' connection, since CommandBehavior.CloseConnection is passed. On an exception the
+    ''' connection is closed and the function returns Nothing. Lines come back in LINEANUMERO order, and the inner joins leave
     ''' out lines whose product or IVA row is missing.
     ''' </summary>
     Public Function drDetalle(ByVal codigo_compra As Long) As SqlDataReader
@@ -1136,10 +1136,11 @@ Public Class Compra
               "AND I.CODIVA = P.CODIVA order by C.LINEANUMERO "
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
 
         End Try
@@ -1147,7 +1148,7 @@ Public Class Compra
 
     ''' <summary>
     ''' The aliases cuota, importe and vencimiento match the detpaganza columns that insertar and
-    ''' Modificar read. The connection stays open after return, and errors reach the caller.
+    ''' Modificar read. The connection stays open until the reader is closed, and errors reach the caller.
     ''' </summary>
     Public Function drfacpag(ByVal codigo_compra As Long) As SqlDataReader
 
@@ -1159,7 +1160,7 @@ Public Class Compra
               " from facturapagar f where f.codcompra = " & codigo_compra & " "
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
 
