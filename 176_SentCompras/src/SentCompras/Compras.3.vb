@@ -29,16 +29,17 @@ Partial Public Class Compras
         Dim j As Integer
         Dim a As Long
 
-        ' Codes for linked orders continue one past the value Maximo returns, or start at 1 when
-        ' it returns 0; e.g. 7 gives 8, 9, ... for the rows inserted below.
-        a = funcion.Maximo("CODDETORDEN", "COMPRASORDENCOMPRA")
-        Select Case a
-            Case 0
-                a = 1
-            Case Else
-                a = a + 1
-        End Select
         Try
+            ' Codes for linked orders continue one past the current maximum, or start at 1 when
+            ' it is 0; e.g. 7 gives 8, 9, ... for the rows inserted below.
+            cmd.CommandText = "SELECT ISNULL(MAX(CODDETORDEN),0) FROM COMPRASORDENCOMPRA WITH (UPDLOCK, HOLDLOCK)"
+            a = CLng(cmd.ExecuteScalar())
+            Select Case a
+                Case 0
+                    a = 1
+                Case Else
+                    a = a + 1
+            End Select
             sql = ""
             sql = "SELECT * FROM COMPRASDETALLE WHERE CODCOMPRA = " & cod_compra & ""
             cmd.CommandText = sql
@@ -171,7 +172,7 @@ Partial Public Class Compras
                 ' get consecutive codes; e.g. with a maximum of 41 the first card gets 42 and the
                 ' next 43. An empty table starts at 1.
                 sql = sql & _
-                  "SET @CODIGO = (SELECT ISNULL(MAX(CODTPY),0) + 1 FROM TPY ) " & _
+                  "SET @CODIGO = (SELECT ISNULL(MAX(CODTPY),0) + 1 FROM TPY WITH (UPDLOCK, HOLDLOCK) ) " & _
                   "INSERT INTO TPY(CODTPY, CODCOMPRA, CODSUCURSAL,CODPRODUCTO,NUMTPY, CANTIDAD,FECGRA,CODUSUARIO,CODEMPRESA,ESTADO,FECHACOMPRA) " & _
                   "VALUES(@CODIGO," & cod_compra & ", " & codigo_sucursal & ", " & _
                   "@CODPRODUCTO, @NUMTPY," & _
@@ -398,7 +399,7 @@ Partial Public Class Compras
             ' returns False without a message. Otherwise it falls through to the message below.
             Try
                 myTrans.Rollback("ModificarCompras")
-            Catch exe As SqlException
+            Catch exe As Exception
                 If Not myTrans.Connection Is Nothing Then
                     Modificar = False
                     Exit Function
