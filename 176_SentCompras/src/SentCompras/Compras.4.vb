@@ -97,8 +97,8 @@ Partial Public Class Compras
                 ' The batch of this branch whose FECHAFIN is still NULL is the one that receives
                 ' the goods.
                 CODPRODUCCION = funcion.Validar_Tabla("CODPRODUCCION", "PRODUCCIONPOLLO", "FECHAFIN IS NULL AND CODSUCURSAL", codSucursal, codEmpresa)
-                ' cantidadDetalle is not incremented inside the loop, so every row written by one
-                ' call gets the same LINEANUMERO.
+                ' cantidadDetalle starts one past the batch's highest LINEANUMERO and is incremented
+                ' for each row written.
                 cantidadDetalle = funcion.Validar_Tabla("LINEANUMERO + 1", "PRODUCCIONPOLLODETALLE", "CODPRODUCCION = " & CODPRODUCCION & " ---", CODPRODUCCION, codEmpresa)
                 Dim CODMONEDACOSTO As Long = funcion.Validar_Tabla("CODMONEDA", "PRODUCCIONPOLLO", "CODPRODUCCION", CODPRODUCCION, codEmpresa)
                 Dim cantidadTotal As Decimal = funcion.Descripcion_Tabla("''), (CANTIDADACTUAL", "PRODUCCIONPOLLO", "CODPRODUCCION", CODPRODUCCION, codEmpresa)
@@ -132,6 +132,7 @@ Partial Public Class Compras
                           cantidadTotalInicial & ") "
                     cmd.CommandText = sql
                     cmd.ExecuteNonQuery()
+                    cantidadDetalle += 1
                     costoTotal += (cantidad * costo)
                 Next
                 If Not codMoneda = CODMONEDACOSTO Then
@@ -270,6 +271,7 @@ Partial Public Class Compras
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDetalle)
         Catch ex As Exception
+            MsgBox(ex.ToString())
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -353,6 +355,7 @@ Partial Public Class Compras
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCuotas)
         Catch ex As Exception
+            MsgBox(ex.ToString())
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -372,6 +375,7 @@ Partial Public Class Compras
             da = New SqlDataAdapter(cmd)
             da.Fill(dtProducto)
         Catch ex As Exception
+            MsgBox(ex.ToString())
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -400,7 +404,7 @@ Partial Public Class Compras
         Catch
             Return 0
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
     End Function
@@ -424,6 +428,7 @@ Partial Public Class Compras
             da = New SqlDataAdapter(cmd)
             da.Fill(dtFormaPago)
         Catch ex As Exception
+            MsgBox(ex.ToString())
         Finally
             ser.Cerrar(sqlc)
         End Try
