@@ -8,7 +8,7 @@ Partial Public Class Compras
         ser.Abrir(sqlc)
         ' The tables are fields reused on every call and Fill appends, so the old rows must go
         ' first. Callers get the same instance back each time, so any earlier result is emptied
-        ' and refilled. If the query fails, it comes back empty.
+        ' and refilled. If the query fails, the error is passed on to the caller.
         dtFormaPago.Rows.Clear()
         sql = ""
         ' The LEFT JOINs let payments with no cash disbursement through, with CODCONCEPTO 0,
@@ -34,6 +34,7 @@ Partial Public Class Compras
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtFormaPago)
         Catch ex As Exception
+            Throw
         Finally
             ' Runs even when Fill throws, so the connection is always closed.
             ser.Cerrar(sqlc)
@@ -92,6 +93,7 @@ Partial Public Class Compras
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtTarjeta)
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -112,6 +114,7 @@ Partial Public Class Compras
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtNotaCredito)
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
