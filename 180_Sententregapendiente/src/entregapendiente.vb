@@ -52,7 +52,7 @@ Public Class entregapendiente
 
             sql = ""
             sql = "DECLARE @CODVENTA NUMERIC(9) " & _
-                   "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS) " & _
+                   "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)) " & _
                    "INSERT INTO VENTAS(CODVENTA, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCLIENTE, CODCOMPROBANTE, NUMVENTA, FECHAVENTA, PORCENTAJEDESCUENTO, CODVENDEDOR, TIPOVENTA, COTIZACION1, COTIZACION2, MODALIDADPAGO, TOTALEXENTA, TOTALGRAVADA, TOTALIVA, TOTALDESCUENTO, ESTADO, FECGRA, TIPOPRECIO, DIRENVIO, COMISIONPROFESIONAL, CODCLIENTEPROFESIONAL) " & _
                    " VALUES (@CODVENTA, " & codMoneda & ", " & codUsuario & ", " & codEmpresa & ", " & codSucursal & ", " & codCliente & ", " & codComprobante & ", @NUMVENTA, '" & fechaVenta & "', @PORCENDESCUENTO, " & codvendedor & ", @TIPOVENTA, @COTIZACION1, @COTIZACION2, @MODALIDAD, @TOTALEXENTA, @TOTALGRAVADA, @TOTALIVA, @TOTALDESCUENTO, " & estado & ", '" & strFecha & "', " & tipoprecio & ", @DIRENVIO, @COMISIONPROFESIONAL, @CODCLIENTEPROFESIONAL) " & _
                    "UPDATE DETPC SET ULTIMO =  @NUMVENTA WHERE IP = @IP AND CODEMPRESA = " & codEmpresa & " AND CODSUCURSAL = " & codSucursal & " AND CODCOMPROBANTE = " & codCompro & " " & _
@@ -257,7 +257,8 @@ Public Class entregapendiente
                 sql = ""
                 sql = "UPDATE PRODUCTOSUCURSAL SET " & _
                       "CANTIDAD = CANTIDAD + '" & Funcion.Cadenas.Reemplazar(tabla_detallepedido.Rows(item)("Cantidad"), ",", ".") & "' " & _
-                      "WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = " & tabla_detallepedido.Rows(item)("Codproducto") & ""
+                      "WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = " & tabla_detallepedido.Rows(item)("Codproducto") & " " & _
+                      "AND EXISTS (SELECT 1 FROM VENTAS WHERE CODVENTA = " & cod_venta & " AND ESTADO = 0)"
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
             Next
@@ -311,15 +312,15 @@ Public Class entregapendiente
                                  "COSTOPROMEDIO, COSTOULTIMO, IVA, [DESC], PORCENCOMI) " & _
                                  "VALUES (" & detalles.Rows(item)("Codproducto") & ", " & cod_venta & ", " & _
                                  "" & detalles.Rows(item)("codmoneda") & ", " & _
-                                 "'" & Funcion.Cadenas.Reemplazar(detalles.Rows(item)("Cantidad"), ",", ".") & "', " & _
-                                 "'" & Funcion.Cadenas.Reemplazar(detalles.Rows(item)("Precioventabruto"), ",", ".") & "', " & _
-                                  "'" & Funcion.Cadenas.Reemplazar(detalles.Rows(item)("Precioventaneto"), ",", ".") & "', " & _
-                                   "'" & Funcion.Cadenas.Reemplazar(detalles.Rows(item)("Precioventalista"), ",", ".") & "', " & _
-                                    "'" & Funcion.Cadenas.Reemplazar(detalles.Rows(item)("costopromedio"), ",", ".") & "', " & _
-                                      "'" & Funcion.Cadenas.Reemplazar(detalles.Rows(item)("ultimocosto"), ",", ".") & "', " & _
-                                       "'" & Funcion.Cadenas.Reemplazar(detalles.Rows(item)("poriva"), ",", ".") & "', " & _
-                                        "'" & Funcion.Cadenas.Reemplazar(detalles.Rows(item)("pordesc"), ",", ".") & "', " & _
-                                         "'" & Funcion.Cadenas.Reemplazar(detalles.Rows(item)("porcencomi"), ",", ".") & "')"
+                                 "'" & CStr(detalles.Rows(item)("Cantidad")).Replace(".", "").Replace(",", ".") & "', " & _
+                                 "'" & CStr(detalles.Rows(item)("Precioventabruto")).Replace(".", "").Replace(",", ".") & "', " & _
+                                  "'" & CStr(detalles.Rows(item)("Precioventaneto")).Replace(".", "").Replace(",", ".") & "', " & _
+                                   "'" & CStr(detalles.Rows(item)("Precioventalista")).Replace(".", "").Replace(",", ".") & "', " & _
+                                    "'" & CStr(detalles.Rows(item)("costopromedio")).Replace(".", "").Replace(",", ".") & "', " & _
+                                      "'" & CStr(detalles.Rows(item)("ultimocosto")).Replace(".", "").Replace(",", ".") & "', " & _
+                                       "'" & CStr(detalles.Rows(item)("poriva")).Replace(".", "").Replace(",", ".") & "', " & _
+                                        "'" & CStr(detalles.Rows(item)("pordesc")).Replace(".", "").Replace(",", ".") & "', " & _
+                                         "'" & CStr(detalles.Rows(item)("porcencomi")).Replace(".", "").Replace(",", ".") & "')"
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
             Next
@@ -482,7 +483,7 @@ Public Class entregapendiente
               "WHERE V.CODVENTA = " & codigo_venta & " order by v.LINEANUMERO"
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
 
         Catch ex As Exception
@@ -584,9 +585,11 @@ Public Class entregapendiente
                " FROM VENTASCONFIG V WHERE V.CODEMPRESA = " & Codigo_Empresa & ""
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader()
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch
+            ser.Cerrar(cnn)
+            Throw
         Finally
 
         End Try
@@ -601,7 +604,7 @@ Public Class entregapendiente
               "from facturacobrar f where f.codventa = " & codigo_venta & " "
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
         End Try
@@ -615,7 +618,7 @@ Public Class entregapendiente
               "PRODUCTOSUCURSAL PS WHERE PS.CODPRODUCTO = " & codigo_de_producto & " AND PS.CODSUCURSAL = " & codigo_sucursal & " "
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader()
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch
         Finally
@@ -641,6 +644,8 @@ Public Class entregapendiente
             ser.Cerrar(cnn)
             Return ds
         Catch
+            ser.Cerrar(cnn)
+            Throw
         Finally
         End Try
     End Function
@@ -699,7 +704,7 @@ Public Class entregapendiente
         sql = sql & condicion
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader()
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
 
@@ -836,7 +841,7 @@ Public Class entregapendiente
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            drm.Close()
+            If drm IsNot Nothing Then drm.Close()
             ser.Cerrar(cnn)
         End Try
     End Function
@@ -854,7 +859,7 @@ Public Class entregapendiente
               "ORDER BY V.LINEANUMERO "
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
 
         Catch ex As Exception
@@ -897,9 +902,9 @@ Public Class entregapendiente
                 Validar_Presupuesto = 0
             Finally
                 dr.Close()
-                ser.Cerrar(cnn)
             End Try
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
 
@@ -918,6 +923,8 @@ Public Class entregapendiente
             ser.Cerrar(cnn)
             Return ds
         Catch
+            ser.Cerrar(cnn)
+            Throw
         Finally
         End Try
     End Function
