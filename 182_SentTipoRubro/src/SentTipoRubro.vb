@@ -33,6 +33,7 @@ Public Class SentTipoRubro
 
         cnn = New SqlConnection
         cnn = ser.Abrir
+        Try
         ' The caller's CODTIPORUBRO is ignored here; the key comes from MaximoMas1, and that key
         ' is what this method returns on success.
         CODTIPORUBRO = sentFuncion.MaximoMas1("CODTIPORUBRO", "TIPORUBRO", cnn)
@@ -81,6 +82,9 @@ Public Class SentTipoRubro
         Catch
             ' Any error is reported only as 0 and the exception is discarded.
             Return 0
+        Finally
+            cnn.Close()
+        End Try
         Finally
             cnn.Close()
         End Try
@@ -186,9 +190,11 @@ Public Class SentTipoRubro
         " WHERE T.CODTIPORUBRO = " & codigo_de_busqueda & " AND T.codempresa = " & codigo_empresa & "", cnn)
         'Dataset
         ds = New DataSet
-        da.Fill(ds)
-
-        cnn.Close()
+        Try
+            da.Fill(ds)
+        Finally
+            cnn.Close()
+        End Try
         Return ds
     End Function
     Public Function ComBoCentroDeCostos(ByVal Codigo_De_Empresa As Integer) As DataSet
@@ -238,7 +244,7 @@ Public Class SentTipoRubro
             End While
 
         Catch e As Exception
-
+            Throw
         Finally
             '  Si hemos ejecuado el DataReader entonces ciérralo
             If dr IsNot Nothing Then
@@ -246,8 +252,7 @@ Public Class SentTipoRubro
             End If
             ser.Cerrar(sqlc)
         End Try
-        ' An error is swallowed and leaves valor at 0, so the caller gets "0" as if no numbers
-        ' existed.
+        ' An error is passed on to the caller.
         Return valor
     End Function
 End Class
