@@ -205,7 +205,7 @@ Public Class Clientes
             ' Adds the customer's single contact row with positional values, so the values must
             ' stay in the table's column order. Its code is the highest CODNOMBRECONTACTO2 plus
             ' one.
-            sql &= "INSERT NOMBRECONTACTO2 VALUES(1,1,1,@CODIGO,(SELECT MAX(CODNOMBRECONTACTO2)+1 FROM NOMBRECONTACTO2),@NOMBRECONTACTO,GETDATE(),@CARGO) "
+            sql &= "INSERT NOMBRECONTACTO2 VALUES(1,1,1,@CODIGO,(SELECT ISNULL(MAX(CODNOMBRECONTACTO2), 0)+1 FROM NOMBRECONTACTO2),@NOMBRECONTACTO,GETDATE(),@CARGO) "
 
             AgregarTexto(cmd, "@NUMCLIENTE", numcliente)
             AgregarTexto(cmd, "@NOMBRE", nombre)
@@ -684,6 +684,8 @@ Public Class Clientes
             da = New SqlDataAdapter(cmd)
             da.Fill(dtZona)
         Catch ex As Exception
+        Finally
+            ser.Cerrar(sqlc)
         End Try
         Return dtZona
     End Function
@@ -705,8 +707,9 @@ Public Class Clientes
                 num = dr.Item("ULTIMO")
             End While
         Catch ex As Exception
+            Throw
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
         Return num
@@ -728,6 +731,8 @@ Public Class Clientes
             da.Fill(dtContacto)
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            ser.Cerrar(sqlc)
         End Try
         Return dtContacto
     End Function
@@ -748,6 +753,8 @@ Public Class Clientes
             da.Fill(dtDatos)
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            ser.Cerrar(sqlc)
         End Try
         Return dtDatos
     End Function
@@ -755,7 +762,7 @@ Public Class Clientes
 
     ''' <summary>
     ''' Returns the new CODCLIENTE, or 0 on failure. Numeric codes are written as given, so a 0 is
-    ''' stored as 0, not NULL. Only codplancuenta "0" becomes NULL.
+    ''' stored as 0, not NULL. Only codplancuenta becomes NULL, when it is "0", empty or not numeric.
     ''' </summary>
     Public Function InsertarMostrador(ByVal numcliente As String, ByVal nombre As String, ByVal apellido As String, _
                                       ByVal usugra As Integer, ByVal codempresa As Integer, ByVal codplancuenta As String, ByVal codzona As Integer, _
@@ -776,7 +783,7 @@ Public Class Clientes
         ' The code is taken on the open connection before the transaction begins.
         id = sentFuncion.MaximoMas1("codcliente", "Clientes", cnn)
 
-        If codplancuenta = 0 Then
+        If Val(codplancuenta) = 0 Then
             codplancuenta = "NULL"
         End If
 
