@@ -684,6 +684,8 @@ Partial Public Class Clientes
             da.Fill(dtZona)
         Catch ex As Exception
 
+        Finally
+            ser.Cerrar(sqlc)
         End Try
 
         Return dtZona
@@ -709,9 +711,9 @@ Partial Public Class Clientes
                 _ultimo = dr("ULTIMO")
             End While
         Catch ex As Exception
-
+            Throw
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
 
@@ -740,6 +742,8 @@ Partial Public Class Clientes
             da.Fill(dtContacto)
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            ser.Cerrar(sqlc)
         End Try
 
         Return dtContacto
@@ -769,6 +773,8 @@ Partial Public Class Clientes
             da.Fill(dtDatos)
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            ser.Cerrar(sqlc)
         End Try
 
         Return dtDatos
@@ -904,7 +910,7 @@ Partial Public Class Clientes
             Return True
         Catch ex As Exception
             Try
-                myTrans.Rollback("InsertarClienteVendedor")
+                myTrans.Rollback("InsertarTipoCliente")
             Catch
                 If Not myTrans.Connection Is Nothing Then
                     Return False
@@ -1045,6 +1051,8 @@ Partial Public Class Clientes
             da.Fill(dtClienteVendedor)
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            ser.Cerrar(sqlc)
         End Try
 
         Return dtClienteVendedor
@@ -1195,6 +1203,7 @@ Partial Public Class Clientes
             MsgBox(ex.ToString())
         Finally
             dt.Dispose()
+            If cnn IsNot Nothing Then ser.Cerrar(cnn)
         End Try
     End Function
 
