@@ -39,7 +39,7 @@ Public Class Laboratorio
 
         ser.Abrir(sqlc)
         ' A city code of zero means no city, and it is stored as NULL.
-        If CodCiudad = CDbl("0") = True Then CodCiudad = "NULL"
+        If Val(CodCiudad) = 0 Then CodCiudad = "NULL"
         ' The rollback below uses this same transaction name.
         myTrans = sqlc.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarLaboratorio")
         cmd.Connection = sqlc
@@ -104,7 +104,7 @@ Public Class Laboratorio
             ByVal email As String, ByVal web As String, _
             ByVal CodCiudad As String, ByVal codUsuario As Long, _
             ByVal codEmpresa As Long) As Boolean
-        Dim codOld As Object
+        Dim codOld As Object = codigo
         ser.Abrir(sqlc)
         ' A zero city code is turned into the "NULL" marker, as in Insertar.
         If CodCiudad = "0" Then CodCiudad = "NULL"
