@@ -96,6 +96,9 @@ Partial Public Class EntregaMercaderiaManualDE
 
                         Catch ex As Exception
                             MsgBox(ex.ToString)
+                            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
+                            tran.Rollback()
+                            ser.Cerrar(cnn)
                             Return False
                         End Try
                     End If
@@ -107,6 +110,7 @@ Partial Public Class EntregaMercaderiaManualDE
         ' Also reached when NuevaEntrega is False or no row qualified. In that case the commit
         ' writes nothing and True is still returned.
         tran.Commit()
+        ser.Cerrar(cnn)
         Return True
     End Function
     ''' <summary>
@@ -193,13 +197,14 @@ Partial Public Class EntregaMercaderiaManualDE
         fecha = DateTime.Parse(Now, formato)
         strFecha = fecha
 
+        Try
         For i As Integer = 0 To detalles.Rows.Count - 1 Step 1
             Dim codigo As String = detalles.Rows(i).Item("Codigo")
             Dim CodVenta As String = detalles.Rows(i).Item("CodEntrega")
             If CodVenta = "0" Then
 
                 CodVenta = max.MaximoMas1("CODENTREGA", "VENTASENTREGA", cnn)
-                For j As Integer = 0 To detalles.Rows.Count - 1 Step 1
+                For j As Integer = i To i Step 1
 
                     Dim Cantidad As String = detalles.Rows(j).Item("cantidad")
                     Cantidad = Cantidad.Replace(".", "")
@@ -236,10 +241,16 @@ Partial Public Class EntregaMercaderiaManualDE
                 Next
             End If
 
+        Next
             tran.Commit()
             ser.Cerrar(cnn)
             Return True
-        Next
+        Catch ex As Exception
+            tran.Rollback()
+            Throw
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
     End Function
 
