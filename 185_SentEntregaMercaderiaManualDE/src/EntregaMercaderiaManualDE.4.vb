@@ -19,9 +19,9 @@ Partial Public Class EntregaMercaderiaManualDE
         sql = ""
 
 
-        ' Joining PRESUPUESTOVENTASDETALLE on the quote code alone repeats each delivery line once
-        ' per quote line. The GROUP BY folds them back to one row per quote, product and barcode,
-        ' hence MAX rather than SUM: with a 3-line quote, a 4-unit line would SUM to 12 while MAX
+        ' Joining PRESUPUESTOVENTASDETALLE on the quote code and product repeats each delivery line
+        ' once per quote line holding that product. The GROUP BY folds them back to one row per quote, product and barcode,
+        ' hence MAX rather than SUM: with the product on 3 quote lines, a 4-unit line would SUM to 12 while MAX
         ' keeps 4. Only the date part of FECHAENTREGA is compared, so a delivery at any hour of
         ' that day matches @fecha. Quantities come back as text from STR(x,15,2): 12.5 becomes
         ' "12.50" right-aligned in 15 characters, so callers must trim before parsing.
@@ -37,7 +37,7 @@ Partial Public Class EntregaMercaderiaManualDE
             + "INNER JOIN REMISIONDETALLE RED ON RE.CODREMISION=RED.CODREMISION" + vbCrLf _
             + "INNER JOIN PRODUCTOS P ON RED.CODPRODUCTO=P.CODPRODUCTO" + vbCrLf _
             + "INNER JOIN PRESUPUESTOVENTAS V ON V.CODPRESUPUESTO=RE.CODPRESUPUESTO" + vbCrLf _
-            + "INNER JOIN PRESUPUESTOVENTASDETALLE VD ON  V.CODPRESUPUESTO=VD.CODPRESUPUESTO" + vbCrLf _
+            + "LEFT JOIN PRESUPUESTOVENTASDETALLE VD ON  V.CODPRESUPUESTO=VD.CODPRESUPUESTO AND VD.CODPRODUCTO=RED.CODPRODUCTO" + vbCrLf _
             + "WHERE  RE.CODREMISION =" & codigo &
             " AND  RE.CODSUCURSAL = " & cod_sucursal &
             " AND cast(fechaentrega as date) = @fecha GROUP BY RE.CODPRESUPUESTO,RED.CODPRODUCTO,P.CODIGOBARRA " +
@@ -64,7 +64,7 @@ Partial Public Class EntregaMercaderiaManualDE
     End Function
 
     ''' <summary>
-    ''' This is the same query as drDetalleCheck3, but it runs through the shared cmd on sqlc. It
+    ''' This is close to the query of drDetalleCheck3, but it runs through the shared cmd on sqlc. It
     ''' fills dtDetalle, which is cleared and returned the same way.
     ''' </summary>
     Public Function DsRecorrerDetalleRemision2(ByVal codigo As Long, ByVal cod_sucursal As Long,
@@ -174,11 +174,11 @@ Partial Public Class EntregaMercaderiaManualDE
            + "RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, ISNULL(RTRIM(P.DESPRODUCTO),'') AS DESPRODUCTO,VD.LINEANUMERO, " + vbCrLf _
            + "P.CODMONEDA AS CODMONEDA, P.CODIVA AS CODIVA,  Ve.ESTADO AS ESTADO, Ve.DIRENVIO as DIRENVIO, " + vbCrLf _
            + "isnull((Select STR (SUM(EM.CANTIDAD),15,2) AS CANTI " +
-           " from remision r, REMISIONDETALLE EM where r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CANTIDADENTREGA," + vbCrLf _
+           " from remision r, REMISIONDETALLE EM where R.CODREMISION=EM.CODREMISION AND r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CANTIDADENTREGA," + vbCrLf _
            + "isnull((Select MAX(R.CODREMISION) AS COD  " +
-           " from remision r, REMISIONDETALLE EM where r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CODENTREGA," + vbCrLf _
+           " from remision r, REMISIONDETALLE EM where R.CODREMISION=EM.CODREMISION AND r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CODENTREGA," + vbCrLf _
            + "isnull((Select  ISNULL(MAX(R.FECHAENTREGA),'') AS FEC " +
-           " from remision r, REMISIONDETALLE EM where r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO),'') as FECHAENTREGA" + vbCrLf _
+           " from remision r, REMISIONDETALLE EM where R.CODREMISION=EM.CODREMISION AND r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO),'') as FECHAENTREGA" + vbCrLf _
            + "FROM VENTAS VE,VENTASDETALLE VD,PRODUCTOS P" + vbCrLf _
            + "WHERE VD.CODVENTA=VE.CODVENTA" + vbCrLf _
            + "AND  VD.CODPRODUCTO=P.CODPRODUCTO and VE.CODVENTA=" & codigo_venta & " ORDER BY VD.LINEANUMERO"
@@ -234,9 +234,9 @@ Partial Public Class EntregaMercaderiaManualDE
             "/*isnull((Select STR (SUM(EM.CANTIDAD),15,2) AS CANTI " +
             " from remision r, REMISIONDETALLE EM where r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CANTIDADENTREGA,*/" + vbCrLf _
             + "isnull((Select MAX(R.CODREMISION) AS COD  " +
-            " from remision r, REMISIONDETALLE EM where r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CODENTREGA," + vbCrLf _
+            " from remision r, REMISIONDETALLE EM where R.CODREMISION=EM.CODREMISION AND r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CODENTREGA," + vbCrLf _
             + "isnull((Select  ISNULL(MAX(R.FECHAENTREGA),'') AS FEC " +
-            " from remision r, REMISIONDETALLE EM where r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO),'') as FECHAENTREGA" + vbCrLf _
+            " from remision r, REMISIONDETALLE EM where R.CODREMISION=EM.CODREMISION AND r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO),'') as FECHAENTREGA" + vbCrLf _
             + "FROM VENTAS VE,VENTASDETALLE VD,PRODUCTOS P" + vbCrLf _
             + "WHERE VD.CODVENTA=VE.CODVENTA" + vbCrLf _
             + "AND  VD.CODPRODUCTO=P.CODPRODUCTO and VE.CODVENTA=" & codigo_venta & " ORDER BY VD.LINEANUMERO"
@@ -273,7 +273,7 @@ Partial Public Class EntregaMercaderiaManualDE
             + "STR ((RED.CANTIDAD),15,2) as CANTIDADENTREGA,RE.CODREMISION AS  CODREMISION, FECHAENTREGA as FECHAENTREGA" + vbCrLf _
             + "FROM REMISION RE,REMISIONDETALLE RED,PRESUPUESTOVENTAS VE,PRESUPUESTOVENTASDETALLE VD,PRODUCTOS P" + vbCrLf _
             + "WHERE  RED.CODREMISION=RE.CODREMISION" + vbCrLf _
-            + "AND VE.CODPRESUPUESTO=RE.CODPRESUPUESTO AND VD.CODPRESUPUESTO=VE.CODPRESUPUESTO" + vbCrLf _
+            + "AND VE.CODPRESUPUESTO=RE.CODPRESUPUESTO AND VD.CODPRESUPUESTO=VE.CODPRESUPUESTO AND VD.CODPRODUCTO=RED.CODPRODUCTO" + vbCrLf _
             + "AND  VD.CODPRODUCTO=P.CODPRODUCTO and VE.CODPRESUPUESTO=" & codigo_venta & " "
 
         Try
@@ -349,10 +349,13 @@ Partial Public Class EntregaMercaderiaManualDE
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
 
-        ' There is no Try here, unlike the other methods, so a database error reaches the caller
+        ' There is no Catch here, unlike the other methods, so a database error reaches the caller
         ' instead of a message box.
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
