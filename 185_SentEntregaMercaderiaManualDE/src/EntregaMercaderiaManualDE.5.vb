@@ -62,6 +62,7 @@ Partial Public Class EntregaMercaderiaManualDE
             dr = cmd.ExecuteReader
             Return dr
         Catch ex As Exception
+            ser.Cerrar(cnn)
         End Try
     End Function
 
@@ -79,13 +80,14 @@ Partial Public Class EntregaMercaderiaManualDE
             While dr.Read
                 Pendi = dr.Item("PENDIENTE")
             End While
+            dr.Close()
 
             EntPro = Pendi
             Return EntPro
 
         Catch ex As Exception
         Finally
-
+            ser.Cerrar(cnn)
         End Try
     End Function
 
@@ -135,17 +137,20 @@ Partial Public Class EntregaMercaderiaManualDE
         Dim EntPro As String
         Dim Pendi As String
         sql = ""
-        sql = " SELECT  isnull((Select RTRIM(MAX(S.NUMSUCURSAL)) AS DESSUC  from VENTASENTREGA EM, SUCURSAL S,VENTASDETALLE VD  where EM.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO AND EM.CODSUCURSAL = S.CODSUCURSAL AND EM.CODPRODUCTO =" & codigo_de_producto & "  AND EM.CODVENTA = " & codigo_venta & "   GROUP BY S.NUMSUCURSAL), ' ') as DESCRISUCURSALENTREGA  "
+        sql = " SELECT  isnull((Select RTRIM(MAX(S.NUMSUCURSAL)) AS DESSUC  from VENTASENTREGA EM, SUCURSAL S,VENTASDETALLE VD  where EM.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO AND EM.CODSUCURSAL = S.CODSUCURSAL AND EM.CODPRODUCTO =" & codigo_de_producto & "  AND EM.CODVENTA = " & codigo_venta & "  ), ' ') as DESCRISUCURSALENTREGA  "
         Try
             cmd = New SqlCommand(sql, cnn)
             dr = cmd.ExecuteReader
             While dr.Read
                 Pendi = dr.Item("DESCRISUCURSALENTREGA")
             End While
+            dr.Close()
             EntPro = Pendi
             Return EntPro
 
         Catch ex As Exception
+        Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
     Public Function Total_Ventas(ByVal codigo_de_producto As Long, ByVal codigo_venta As Long) As Decimal
@@ -160,10 +165,13 @@ Partial Public Class EntregaMercaderiaManualDE
             While dr.Read
                 Pendi = dr.Item("CANTIDADVENTA")
             End While
+            dr.Close()
 
             Return Pendi
 
         Catch ex As Exception
+        Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
     Public Function CargarComprobantes(ByVal codigo_empresa As Long, ByVal condicion As String) As SqlDataReader
@@ -213,7 +221,7 @@ Partial Public Class EntregaMercaderiaManualDE
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            drMone.Close()
+            If drMone IsNot Nothing Then drMone.Close()
             ser.Cerrar(cnn)
         End Try
     End Function
@@ -263,10 +271,13 @@ Partial Public Class EntregaMercaderiaManualDE
                 Tot = Math.Round(dr.Item("CANTIDADVENTA"), 2)
                 Total = Tot
             End While
+            dr.Close()
 
             Return Total
 
         Catch ex As Exception
+        Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
     Public Function BuscaChofer(ByVal cod_vehiculo As Long, ByVal CODEMPRESA As Long) As DataSet
@@ -303,10 +314,13 @@ Partial Public Class EntregaMercaderiaManualDE
             While dr.Read
                 Pendi = dr.Item("CANTIDADORDEN")
             End While
+            dr.Close()
 
             Return Pendi
 
         Catch ex As Exception
+        Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
     Public Function drDetalleRemision2(ByVal codigo_venta As Long, ByVal tipo As Long) As SqlDataReader
@@ -318,7 +332,7 @@ Partial Public Class EntregaMercaderiaManualDE
         "P.CODMONEDA AS CODMONEDA, P.CODIVA AS CODIVA,  Ve.ESTADO AS ESTADO, Ve.DIRENVIO as DIRENVIO, " & vbCrLf & _
         "isnull((Select STR (SUM(EM.CANTIDAD),15,2) AS CANTI  from remision r, REMISIONDETALLE EM where R.CODREMISION=em.CODREMISION and r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CANTIDADENTREGA," & vbCrLf & _
         "isnull((Select MAX(R.CODREMISION) AS COD   from remision r, REMISIONDETALLE EM where R.CODREMISION=em.CODREMISION and r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CODENTREGA," & vbCrLf & _
-        "isnull((Select  ISNULL(MAX(R.FECHAENTREGA),'') AS FEC  from remision r, REMISIONDETALLE EM where r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO),'') as FECHAENTREGA" & vbCrLf & _
+        "isnull((Select  ISNULL(MAX(R.FECHAENTREGA),'') AS FEC  from remision r, REMISIONDETALLE EM where R.CODREMISION=em.CODREMISION and r.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO),'') as FECHAENTREGA" & vbCrLf & _
         "FROM VENTAS VE,VENTASDETALLE VD,PRODUCTOS P" & vbCrLf & _
         "WHERE VD.CODVENTA=VE.CODVENTA" & vbCrLf & _
         "AND  VD.CODPRODUCTO=P.CODPRODUCTO and VE.CODVENTA=" & codigo_venta & " order by VD.LINEANUMERO "
@@ -344,9 +358,12 @@ Partial Public Class EntregaMercaderiaManualDE
             While dr.Read
                 Pendi = dr.Item("ORDENENTREGADA")
             End While
+            dr.Close()
             EntPro = Pendi
             Return EntPro
         Catch ex As Exception
+        Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
 End Class
