@@ -119,6 +119,11 @@ Partial Public Class EntregaMercaderiaManualDE
                         ' Any error shows the message and returns False before the commit, so rows
                         ' inserted earlier in this call are not committed.
                         MsgBox(ex.ToString)
+                        Try
+                            transac.Rollback()
+                        Catch
+                        End Try
+                        ser.Cerrar(cnn)
                         insertar2 = False
                         Exit Function
                     End Try
@@ -136,6 +141,7 @@ Partial Public Class EntregaMercaderiaManualDE
             Exit Function
         Else
             transac.Commit()
+            ser.Cerrar(cnn)
             insertar2 = True
         End If
     End Function
@@ -329,6 +335,8 @@ Partial Public Class EntregaMercaderiaManualDE
             While (dr.Read())
                 insertEntrega = dr("PENDIENTE")
             End While
+            dr.Close()
+            ser.Cerrar(cnn)
 
             Entrega_Ventas2 = insertEntrega
             Exit Function
@@ -360,7 +368,7 @@ Partial Public Class EntregaMercaderiaManualDE
                       vbCrLf & " isnull((Select MAX(EM.FECHAENTREGA) AS FEC  from VENTASENTREGA EM where EM.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as FECHAENTREGA, " & _
                      vbCrLf & " isnull((Select MAX(EM.CODUSUARIO) AS CODUSUARIO  from VENTASENTREGA EM where EM.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as CODUSUARIO, " & _
                       vbCrLf & " P.ULTIMOCOSTO as ULTIMOCOSTO, P.COSTOPP as COSTOPROMEDIO " & _
-                      vbCrLf & " FROM VENTASDETALLE VD, PRODUCTOS P, VENTAS V,SUCURSAL S " & _
+                      vbCrLf & " FROM VENTASDETALLE VD, PRODUCTOS P, VENTAS V LEFT OUTER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " & _
                       vbCrLf & " WHERE(VD.CODVENTA = " & codigo_venta & " And VD.CODPRODUCTO = P.CODPRODUCTO AND V.CODVENTA = VD.CODVENTA ) " & _
                       vbCrLf & " AND VD.CANTIDADVENTA - isnull((Select STR (SUM(EM.CANTIDAD),15,2) AS CANTI  from VENTASENTREGA EM where EM.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0)  > 0 " & _
                       vbCrLf & "order by VD.LINEANUMERO  "
@@ -378,7 +386,7 @@ Partial Public Class EntregaMercaderiaManualDE
                         vbCrLf & " isnull((Select MAX(EM.FECHAENTREGA) AS FEC  from VENTASENTREGA EM where EM.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as FECHAENTREGA, " & _
                         vbCrLf & " isnull((Select max(EM.BULTO) from VENTASENTREGA EM where EM.CODVENTA = VD.CODVENTA and EM.CODPRODUCTO = VD.CODPRODUCTO), 0) as BULTO, " & _
                         vbCrLf & " P.ULTIMOCOSTO as ULTIMOCOSTO, P.COSTOPP as COSTOPROMEDIO " & _
-                        vbCrLf & " FROM VENTASDETALLE VD, PRODUCTOS P, VENTAS V ,SUCURSAL S " & _
+                        vbCrLf & " FROM VENTASDETALLE VD, PRODUCTOS P, VENTAS V LEFT OUTER JOIN SUCURSAL S ON S.CODSUCURSAL = V.CODSUCURSAL " & _
                         vbCrLf & " WHERE(VD.CODVENTA = " & codigo_venta & " And VD.CODPRODUCTO = P.CODPRODUCTO AND V.CODVENTA = VD.CODVENTA) " & _
                         vbCrLf & "order by VD.LINEANUMERO  "
         End If
@@ -557,7 +565,7 @@ Partial Public Class EntregaMercaderiaManualDE
               vbCrLf & "INNER JOIN REMISIONDETALLE RED ON RE.CODREMISION=RED.CODREMISION" & vbCrLf & _
               "INNER JOIN PRODUCTOS P ON RED.CODPRODUCTO=P.CODPRODUCTO" & vbCrLf & _
                 "INNER JOIN PRESUPUESTOVENTAS V ON V.CODPRESUPUESTO=RE.CODPRESUPUESTO" & _
-              vbCrLf & "INNER JOIN PRESUPUESTOVENTASDETALLE VD ON  V.CODPRESUPUESTO=VD.CODPRESUPUESTO" & _
+              vbCrLf & "LEFT OUTER JOIN PRESUPUESTOVENTASDETALLE VD ON  V.CODPRESUPUESTO=VD.CODPRESUPUESTO AND VD.CODPRODUCTO=RED.CODPRODUCTO" & _
               vbCrLf & "WHERE  RE.CODREMISION =" & codigo & " AND  RE.CODSUCURSAL = " & cod_sucursal & " AND cast(fechaentrega as date) = @FECHA " & _
               vbCrLf & "GROUP BY RE.CODPRESUPUESTO,RED.CODPRODUCTO,P.CODIGOBARRA " & _
                " ORDER BY LINEANUMERO"
