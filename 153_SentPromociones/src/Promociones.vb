@@ -558,9 +558,9 @@ Public Class Promociones
                 " ISNULL((  " & vbCrLf & _
                 " SELECT  " & vbCrLf & _
                 " CASE WHEN MAX(VIGENCIAHASTA) >= @fecha THEN " & vbCrLf & _
-                "   MAX(RTRIM(PRE.PRECIOPROMOCION))  " & vbCrLf & _
+                "   RTRIM(MAX(PRE.PRECIOPROMOCION))  " & vbCrLf & _
                 " ELSE  " & vbCrLf & _
-                "   MAX(RTrim(PRE.PRECIOVENTA))  " & vbCrLf & _
+                "   RTRIM(MAX(PRE.PRECIOVENTA))  " & vbCrLf & _
                 " End   " & vbCrLf & _
                 " FROM PRECIO PRE " & vbCrLf & _
                 " WHERE PRE.CODPRODUCTO = PR.CODPRODUCTOREF " & vbCrLf & _
@@ -643,9 +643,9 @@ Public Class Promociones
          " ISNULL((  " & vbCrLf & _
          " SELECT  " & vbCrLf & _
          " CASE WHEN MAX(VIGENCIAHASTA) >= @fecha THEN " & vbCrLf & _
-         "   MAX(RTRIM(PRE.PRECIOPROMOCION))  " & vbCrLf & _
+         "   RTRIM(MAX(PRE.PRECIOPROMOCION))  " & vbCrLf & _
          " ELSE  " & vbCrLf & _
-         "   MAX(RTrim(PRE.PRECIOVENTA))  " & vbCrLf & _
+         "   RTRIM(MAX(PRE.PRECIOVENTA))  " & vbCrLf & _
          " End   " & vbCrLf & _
          " FROM PRECIO PRE " & vbCrLf & _
          "   WHERE PRE.CODPRODUCTO = PR.CODPRODUCTOREF " & vbCrLf & _
