@@ -578,6 +578,7 @@ Public Class Promociones
                 " AND PR.CANTIDADPRO = (select MAX(PRR.cantidadpro) from PROMOCIONES PRR where PRR.CODPRODUCTO = @codproducto" & _
                 "                       AND PRR.CODSUCURSAL =  @codsucursal " & vbCrLf & _
                 "                       AND @fecha >= PRR.FECHADESDE AND @fecha <= PRR.FECHAHASTA " & vbCrLf & _
+                "                       AND PRR.CODTIPOCLIENTE IS NULL " & vbCrLf & _
                 "                       AND PRR.CANTIDADPRO <= @cantidad AND PRR.CODLISTA = @codlista)"
         End If
         Try
