@@ -235,6 +235,7 @@ Public Class Promociones
                 ser.Cerrar(cnn)
             End Try
         Finally
+            If cnn IsNot Nothing AndAlso cnn.State <> ConnectionState.Closed Then ser.Cerrar(cnn)
         End Try
     End Function
 
@@ -309,6 +310,7 @@ Public Class Promociones
                 ser.Cerrar(cnn)
             End Try
         Finally
+            If cnn IsNot Nothing AndAlso cnn.State <> ConnectionState.Closed Then ser.Cerrar(cnn)
         End Try
     End Function
 
