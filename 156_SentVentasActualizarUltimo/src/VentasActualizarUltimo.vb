@@ -711,7 +711,7 @@ Public Class VentasActualizarUltimo
                     For d = 0 To datadetalle.Rows.Count - 1
                         'aqui calculamos lo que va para el detalle
                         precio_neto = datadetalle.Rows(d).Item("precioventabruto") * porcentaje / 100
-                        If Decimal.Subtract(precio_neto, Int(precio_neto)) = 0.5 Then precio_neto = Convert.ToDouble(precio_neto) + 0.01
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(precio_neto, Int(precio_neto)) = 0.5 Then precio_neto = Convert.ToDouble(precio_neto) + 0.01
                         precio_neto = Math.Round(precio_neto, reportar_decimal)
                         precio_neto = precio_neto * datadetalle.Rows(d).Item("cantidadventa")
 
@@ -790,31 +790,31 @@ Public Class VentasActualizarUltimo
                         cantidadventa = cantidadventa.Replace(".", "")
                         cantidadventa = cantidadventa.Replace(",", ".")
                         precioventabrutoD = datadetalle.Rows(d).Item("precioventabruto") * porcentaje / 100
-                        If Decimal.Subtract(precioventabrutoD, Int(precioventabrutoD)) = 0.5 Then precioventabrutoD = Convert.ToDouble(precioventabrutoD) + 0.01
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(precioventabrutoD, Int(precioventabrutoD)) = 0.5 Then precioventabrutoD = Convert.ToDouble(precioventabrutoD) + 0.01
                         precioventabrutoD = Math.Round(precioventabrutoD, reportar_decimal)
                         precioventabruto = precioventabrutoD
                         precioventabruto = precioventabruto.Replace(".", "")
                         precioventabruto = precioventabruto.Replace(",", ".")
                         precioventanetoD = datadetalle.Rows(d).Item("precioventaneto") * porcentaje / 100
-                        If Decimal.Subtract(precioventanetoD, Int(precioventanetoD)) = 0.5 Then precioventanetoD = Convert.ToDouble(precioventanetoD) + 0.01
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(precioventanetoD, Int(precioventanetoD)) = 0.5 Then precioventanetoD = Convert.ToDouble(precioventanetoD) + 0.01
                         precioventanetoD = Math.Round(precioventanetoD, reportar_decimal)
                         precioventaneto = precioventanetoD
                         precioventaneto = precioventaneto.Replace(".", "")
                         precioventaneto = precioventaneto.Replace(",", ".")
                         precioventalistaD = datadetalle.Rows(d).Item("precioventalista") * porcentaje / 100
-                        If Decimal.Subtract(precioventalistaD, Int(precioventalistaD)) = 0.5 Then precioventalistaD = Convert.ToDouble(precioventalistaD) + 0.01
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(precioventalistaD, Int(precioventalistaD)) = 0.5 Then precioventalistaD = Convert.ToDouble(precioventalistaD) + 0.01
                         precioventalistaD = Math.Round(precioventalistaD, reportar_decimal)
                         precioventalista = precioventalistaD
                         precioventalista = precioventalista.Replace(".", "")
                         precioventalista = precioventalista.Replace(",", ".")
                         costopromedioD = datadetalle.Rows(d).Item("costopromedio") * porcentaje / 100
-                        If Decimal.Subtract(costopromedioD, Int(costopromedioD)) = 0.5 Then costopromedioD = Convert.ToDouble(costopromedioD) + 0.01
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(costopromedioD, Int(costopromedioD)) = 0.5 Then costopromedioD = Convert.ToDouble(costopromedioD) + 0.01
                         costopromedioD = Math.Round(costopromedioD, reportar_decimal)
                         costopromedio = costopromedioD
                         costopromedio = costopromedio.Replace(".", "")
                         costopromedio = costopromedio.Replace(",", ".")
                         costoultimoD = datadetalle.Rows(d).Item("costoultimo") * porcentaje / 100
-                        If Decimal.Subtract(costoultimoD, Int(costoultimoD)) = 0.5 Then costoultimoD = Convert.ToDouble(costoultimoD) + 0.01
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(costoultimoD, Int(costoultimoD)) = 0.5 Then costoultimoD = Convert.ToDouble(costoultimoD) + 0.01
                         costoultimoD = Math.Round(costoultimoD, reportar_decimal)
                         costoultimo = costoultimoD
                         costoultimo = costoultimo.Replace(".", "")
@@ -1199,7 +1199,7 @@ Public Class VentasActualizarUltimo
                     For d = 0 To datadetalle.Rows.Count - 1
                         'aqui calculamos lo que va para el detalle
                         precio_neto = datadetalle.Rows(d).Item("precioventaneto") * porcentaje / 100
-                        If Decimal.Subtract(precio_neto, Int(precio_neto)) = 0.5 Then precio_neto = Convert.ToDouble(precio_neto) + 0.01
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(precio_neto, Int(precio_neto)) = 0.5 Then precio_neto = Convert.ToDouble(precio_neto) + 0.01
                         precio_neto = Math.Round(precio_neto, reportar_decimal)
                         precio_neto = precio_neto * datadetalle.Rows(d).Item("cantidadventa")
 
@@ -1265,31 +1265,31 @@ Public Class VentasActualizarUltimo
                         cantidadventa = cantidadventa.Replace(".", "")
                         cantidadventa = cantidadventa.Replace(",", ".")
                         precioventabrutoD = datadetalle.Rows(d).Item("precioventabruto") * porcentaje / 100
-                        If Decimal.Subtract(precioventabrutoD, Int(precioventabrutoD)) = 0.5 Then precioventabrutoD = Convert.ToDouble(precioventabrutoD) + 0.01
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(precioventabrutoD, Int(precioventabrutoD)) = 0.5 Then precioventabrutoD = Convert.ToDouble(precioventabrutoD) + 0.01
                         precioventabrutoD = Math.Round(precioventabrutoD, reportar_decimal)
                         precioventabruto = precioventabrutoD
                         precioventabruto = precioventabruto.Replace(".", "")
                         precioventabruto = precioventabruto.Replace(",", ".")
                         precioventanetoD = datadetalle.Rows(d).Item("precioventaneto") * porcentaje / 100
-                        If Decimal.Subtract(precioventanetoD, Int(precioventanetoD)) = 0.5 Then precioventanetoD = Convert.ToDouble(precioventanetoD) + 0.01
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(precioventanetoD, Int(precioventanetoD)) = 0.5 Then precioventanetoD = Convert.ToDouble(precioventanetoD) + 0.01
                         precioventanetoD = Math.Round(precioventanetoD, reportar_decimal)
                         precioventaneto = precioventanetoD
                         precioventaneto = precioventaneto.Replace(".", "")
                         precioventaneto = precioventaneto.Replace(",", ".")
                         precioventalistaD = datadetalle.Rows(d).Item("precioventalista") * porcentaje / 100
-                        If Decimal.Subtract(precioventalistaD, Int(precioventalistaD)) = 0.5 Then precioventalistaD = Convert.ToDouble(precioventalistaD) + 0.01
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(precioventalistaD, Int(precioventalistaD)) = 0.5 Then precioventalistaD = Convert.ToDouble(precioventalistaD) + 0.01
                         precioventalistaD = Math.Round(precioventalistaD, reportar_decimal)
                         precioventalista = precioventalistaD
                         precioventalista = precioventalista.Replace(".", "")
                         precioventalista = precioventalista.Replace(",", ".")
                         costopromedioD = datadetalle.Rows(d).Item("costopromedio") * porcentaje / 100
-                        If Decimal.Subtract(costopromedioD, Int(costopromedioD)) = 0.5 Then costopromedioD = Convert.ToDouble(costopromedioD) + 0.01
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(costopromedioD, Int(costopromedioD)) = 0.5 Then costopromedioD = Convert.ToDouble(costopromedioD) + 0.01
                         costopromedioD = Math.Round(costopromedioD, reportar_decimal)
                         costopromedio = costopromedioD
                         costopromedio = costopromedio.Replace(".", "")
                         costopromedio = costopromedio.Replace(",", ".")
                         costoultimoD = datadetalle.Rows(d).Item("costoultimo") * porcentaje / 100
-                        If Decimal.Subtract(costoultimoD, Int(costoultimoD)) = 0.5 Then costoultimoD = Convert.ToDouble(costoultimoD) + 0.01
+                        If reportar_decimal = 0 AndAlso Decimal.Subtract(costoultimoD, Int(costoultimoD)) = 0.5 Then costoultimoD = Convert.ToDouble(costoultimoD) + 0.01
                         costoultimoD = Math.Round(costoultimoD, reportar_decimal)
                         costoultimo = costoultimoD
                         costoultimo = costoultimo.Replace(".", "")
