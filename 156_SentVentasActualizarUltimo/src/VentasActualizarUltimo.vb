@@ -916,6 +916,7 @@ Public Class VentasActualizarUltimo
             MsgBox("Error" & vbCrLf & ex.Message)
             Return 0
         Finally
+            cnn2.Close()
             cnn.Close()
         End Try
     End Function
@@ -1392,6 +1393,7 @@ Public Class VentasActualizarUltimo
             MsgBox("Error" & vbCrLf & ex.Message)
             Return 0
         Finally
+            cnn2.Close()
             cnn.Close()
         End Try
     End Function
