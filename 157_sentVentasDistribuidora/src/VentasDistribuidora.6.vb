@@ -392,8 +392,11 @@ Partial Public Class VentasDistribuidora
         sql = "select codventa from ventas V where V.codempresa = " & codigo_empresa & " and V.ESTADO <> 5  ORDER BY CODVENTA DESC"
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
