@@ -414,8 +414,11 @@ Partial Public Class VentasDistribuidora
         sql = "select codventa from ventas V where V.codempresa = " & codigo_empresa & " and V.ESTADO NOT IN(1,5) AND V.ENTREGADO = " & entregado
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
@@ -435,8 +438,11 @@ Partial Public Class VentasDistribuidora
         da = New SqlDataAdapter(sql, cnn)
         da.SelectCommand.Parameters.AddWithValue("@codsucursal", codSucPertenece)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
@@ -455,8 +461,11 @@ Partial Public Class VentasDistribuidora
         da = New SqlDataAdapter(sql, cnn)
         da.SelectCommand.Parameters.AddWithValue("@codsucursal", codSucPertenece)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
