@@ -89,6 +89,7 @@ Partial Public Class VentasDistribuidora
                 & "AND D.CODSUCURSAL = " & codSucursal & " " & vbCrLf _
                 & "AND D.IP = @pIP " & vbCrLf _
                 & "AND D.CODCOMPROBANTE = " & codCompro & ") " & vbCrLf _
+                & "IF @NUMORDEN IS NULL SET @NUMORDEN = 1 " & vbCrLf _
                 & "WHILE @CONDICION = 10 " & vbCrLf _
                 & "	BEGIN " & vbCrLf _
                 & "       SET @NUMEROCOMPROBANTE1 = @NUMSUCURSAL + @NROTIMBRADO + REPLICATE('0', 6 - LEN(@NUMORDEN)) + RTRIM(@NUMORDEN) " & vbCrLf _
