@@ -279,9 +279,11 @@ INSERT INTO VENTAS(CODVENTA, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, COD
                 sql = ""
                 Dim codingreso As Long
                 sql = "DECLARE @CODIGO NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESO),0) + 1 FROM CAJAINGRESOS WITH (UPDLOCK, HOLDLOCK))
-INSERT INTO CAJAINGRESOS(CODINGRESO, TIPOINGRESO, CODUSUARIO, CODEMPRESA, NUMCAJA, CODMONEDA, COTIZACION1, COTIZACION2, VUELTO, FECINGRESO, FECGRA, OBSERVACION) VALUES(@CODIGO, 0, " & codUsuario & ", " & codEmpresa & ", " & numCaja & ", " & codMoneda & ", " & cotizacion1 & ", " & cotizacion2 & ", " & vuelto & ", '" & fechaVenta & "', GETDATE(), '') 
+INSERT INTO CAJAINGRESOS(CODINGRESO, TIPOINGRESO, CODUSUARIO, CODEMPRESA, NUMCAJA, CODMONEDA, COTIZACION1, COTIZACION2, VUELTO, FECINGRESO, FECGRA, OBSERVACION) VALUES(@CODIGO, 0, " & codUsuario & ", " & codEmpresa & ", " & numCaja & ", " & codMoneda & ", @PCOTIZACION1, @PCOTIZACION2, " & vuelto & ", '" & fechaVenta & "', GETDATE(), '') 
 INSERT INTO CAJAFACTURASCOBRADAS(CODINGRESO, CODVENTA) VALUES(@CODIGO, " & codventa & ") SELECT @CODIGO AS CODIGO "
                 comando.CommandText = sql
+                comando.Parameters.AddWithValue("@PCOTIZACION1", If(cotizacion1, ""))
+                comando.Parameters.AddWithValue("@PCOTIZACION2", If(cotizacion2, ""))
                 dr = comando.ExecuteReader
                 If dr.HasRows = True Then
                     dr.Read()
