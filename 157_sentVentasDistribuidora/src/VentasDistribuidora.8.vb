@@ -386,7 +386,7 @@ Partial Public Class VentasDistribuidora
     Public Function InsertarAuditoria(ByVal codventa As Long, ByVal codusuario As Long, ByVal accion As Long) As Boolean
         ser = New BD.ABD
         cnn = New SqlConnection
-        cmd = New SqlCommand
+        Dim cmd As New SqlCommand
         cnn = ser.Abrir
         Dim myTrans As SqlTransaction
         myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarAuditoria")
