@@ -565,7 +565,6 @@ ByVal NroTimbrado As String, ByVal numCaja As Long, ByVal vuelto As String, ByRe
                     Return x
                 End If
             End Try
-            MsgBox("Error" & vbNewLine & ex.Message)
             x = 0
         Finally
             ser.Cerrar(cnn)
