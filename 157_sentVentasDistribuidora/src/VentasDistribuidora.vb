@@ -45,7 +45,7 @@ Partial Public Class VentasDistribuidora
         costo_promedio = 0
 
         ' Same rule for the professional client: zero is sent as a null CODCLIENTEPROFESIONAL.
-        If codClienteprofesional = 0 Then
+        If Val(codClienteprofesional) = 0 Then
             codClienteprofesional = "NULL"
         End If
 
@@ -61,7 +61,7 @@ Partial Public Class VentasDistribuidora
         ' Drops the thousands dots before turning the decimal comma into a dot; in the other order
         ' the new dot would be removed too. Example: "1.234,56" becomes "1234,56", then "1234.56",
         ' which ValorNumerico parses.
-        promedioComision = promedioComision.Replace(".", "")
+        promedioComision = If(promedioComision, "").Replace(".", "")
         promedioComision = promedioComision.Replace(",", ".")
         Try
 
