@@ -43,7 +43,7 @@ ByVal NroTimbrado As String, ByVal numCaja As Long, ByVal vuelto As String, ByRe
         costo_promedio = 0
 
         ' A zero code becomes the same "NULL" marker, so CODCLIENTEPROFESIONAL is stored as NULL.
-        If codClienteprofesional = 0 Then
+        If Val(codClienteprofesional) = 0 Then
             codClienteprofesional = "NULL"
         End If
 
@@ -61,7 +61,7 @@ ByVal NroTimbrado As String, ByVal numCaja As Long, ByVal vuelto As String, ByRe
         ' Numeric text must use dot thousands separators and a comma decimal: "1.234,50" becomes
         ' "1234.50". A value already written with a decimal point loses it, so "12.5" becomes
         ' "125".
-        promedioComision = promedioComision.Replace(".", "")
+        promedioComision = If(promedioComision, "").Replace(".", "")
         promedioComision = promedioComision.Replace(",", ".")
         Dim i As Integer
         Dim coti1, coti2, importeForma As String
