@@ -63,7 +63,7 @@ Partial Public Class VentasDistribuidora
         cnn = ser.Abrir()
         costo_promedio = 0
         ' A professional-client code of "0" is stored as NULL, the same way as the codes above.
-        If codClienteprofesional = 0 Then
+        If Val(codClienteprofesional) = 0 Then
             codClienteprofesional = "NULL"
         End If
 
@@ -79,7 +79,7 @@ Partial Public Class VentasDistribuidora
         ' Converts local number format to invariant: "1.234,56" becomes "1234,56" and then
         ' "1234.56". Dots must be removed before commas become dots. The same two-step conversion
         ' is applied below to every amount, rate and quantity that arrives as text.
-        promedioComision = promedioComision.Replace(".", "")
+        promedioComision = If(promedioComision, "").Replace(".", "")
         promedioComision = promedioComision.Replace(",", ".")
         ' Numbering and the DETPC counter use the parent branch when the branch has one, and fall
         ' back to codSucursal otherwise. The sale row and the stock movements always use
