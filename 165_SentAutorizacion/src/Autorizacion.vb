@@ -232,7 +232,7 @@ Public Class Autorizacion
                       " USUFAC, TOTALFACTURA, AUTORIZAVENCIMIENTO, AUTORIZALIMITE, SOLICITAVENCIMIENTO, " & _
                       "SOLICITALIMITE, AUTORIZADESCUENTO, SOLICITADESCUENTO, DESCUENTO, TOTALDESCUENTO) " & _
                       "VALUES (" & codCondicionPago & "," & codigo_ip & ", " & codigo_empresa & ", " & codigo_sucursal & ", " & codigo_cliente & ", " & _
-                      codigo_usuario & ", @total, 0, 0, 0, 0, 0, 0, 0, 0)"
+                      codigo_usuario & ", @total, 0, 0, " & If(autorizavencimiento, 1, 0) & ", " & If(autorizalimite, 1, 0) & ", 0, " & If(autorizadescuento, 1, 0) & ", 0, 0)"
                 cmd.Parameters.AddWithValue("@total", Decimal.Parse(total_factura, System.Globalization.CultureInfo.InvariantCulture))
 
             Else
@@ -352,7 +352,7 @@ Public Class Autorizacion
                       " USUFAC, TOTALFACTURA, AUTORIZAVENCIMIENTO, AUTORIZALIMITE, SOLICITAVENCIMIENTO, " & _
                       "SOLICITALIMITE, AUTORIZADESCUENTO, SOLICITADESCUENTO, DESCUENTO, TOTALDESCUENTO ) " & _
                       "VALUES (" & codCondicionPago & "," & codigo_ip & ", " & codigo_empresa & ", " & codigo_sucursal & ", " & codigo_cliente & ", " & _
-                      codigo_usuario & ", @total, 0, 0, 0, 0, 0, 0," & descuentonuevo & ", 0)"
+                      codigo_usuario & ", @total, 0, 0, " & If(autorizavencimiento, 1, 0) & ", " & If(autorizalimite, 1, 0) & ", 0, " & If(autorizadescuento, 1, 0) & "," & descuentonuevo & ", 0)"
                 cmd.Parameters.AddWithValue("@total", Decimal.Parse(total_factura, System.Globalization.CultureInfo.InvariantCulture))
 
             Else
@@ -469,7 +469,7 @@ Public Class Autorizacion
                       " USUFAC, TOTALFACTURA, AUTORIZAVENCIMIENTO, AUTORIZALIMITE, SOLICITAVENCIMIENTO, " & _
                       "SOLICITALIMITE, AUTORIZADESCUENTO, SOLICITADESCUENTO, DESCUENTO, TOTALDESCUENTO) " & _
                       "VALUES (" & codigo_ip & ", " & codigo_empresa & ", " & codigo_sucursal & ", " & codigo_cliente & ", " & _
-                      codigo_usuario & ", @total, 0, 0, 0, 0, 0, 0," & descuentonuevo & ", 0)"
+                      codigo_usuario & ", @total, 0, 0, " & If(autorizavencimiento, 1, 0) & ", " & If(autorizalimite, 1, 0) & ", 0, " & If(autorizadescuento, 1, 0) & "," & descuentonuevo & ", 0)"
                 cmd.Parameters.AddWithValue("@total", Decimal.Parse(total_factura, System.Globalization.CultureInfo.InvariantCulture))
 
             Else
