@@ -337,7 +337,7 @@ CERTIFICADO = @CERTIFICADO, PASSWORD = @PASSWORD, FECGRA = GETDATE() WHERE CODEM
             Catch ex As Exception
                 MsgBox(ex.Message)
                 Try
-                    tran.Rollback("GuardarCertificado")
+                    If tran IsNot Nothing Then tran.Rollback("GuardarCertificado")
                 Catch ex2 As System.Data.SqlClient.SqlException
                     If tran.Connection IsNot Nothing Then
                         MsgBox("Error" & vbCrLf & ex2.Message)
