@@ -128,8 +128,8 @@ Public Class ProduccionConfigHuevo
             myTrans.Commit()
             Return True
         Catch ex As Exception
-            ' Here the error is shown before the rollback is tried. Eliminar shows it after the
-            ' rollback and EliminarTodo shows nothing.
+            ' Here the error is shown before the rollback is tried. Eliminar and EliminarTodo show
+            ' it after the rollback.
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("ModificarProduccionConfig")
@@ -204,6 +204,7 @@ Public Class ProduccionConfigHuevo
                     Return False
                 End If
             End Try
+            MsgBox(ex.ToString)
             Return False
         Finally
             ser.Cerrar(sqlc)
