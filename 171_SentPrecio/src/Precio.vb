@@ -320,6 +320,7 @@ Public Class Precio
             Return True
 
         Catch ex As Exception
+            If file IsNot Nothing Then file.Close()
             Try
                 myTrans.Rollback("ModificarPrecio")
             Catch ex1 As Exception
@@ -485,7 +486,7 @@ Public Class Precio
     ''' <summary>
     ''' The argument is matched against CODEMPRESA, not CODPRODUCTO. The same DataTable instance is
     ''' cleared and returned on every call, so a table kept from an earlier call is emptied by the
-    ''' next one. Errors are swallowed, and the table comes back empty or partly filled.
+    ''' next one. On error a message box is shown, and the table comes back empty or partly filled.
     ''' </summary>
     Public Function DsRecorrerCodigo(ByVal codigo As Long) As DataTable
 
@@ -506,7 +507,7 @@ Public Class Precio
             da.Fill(dtCodigo)
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
 
