@@ -160,7 +160,7 @@ Public Class Comprobante
 
         ' Same payment-mode rules as in Insertar: -1 means 1, and non-sales vouchers are forced to
         ' 0.
-        If Ventas = 0 Then
+        If Val(Ventas) = 0 Then
             modalidadpago = 0
         End If
 
