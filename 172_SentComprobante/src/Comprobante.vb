@@ -236,8 +236,11 @@ Public Class Comprobante
                " AND C.CODEMPRESA = " & codigo_empresa & " "
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 End Class
