@@ -199,7 +199,7 @@ Public Class formula
                 MsgBox(ex.ToString)
                 Try
                     myTrans.Rollback("InsertarFormula")
-                Catch o As SqlException
+                Catch o As Exception
                     If Not myTrans.Connection Is Nothing Then
                         Return False
                     End If
@@ -286,7 +286,7 @@ Public Class formula
             Catch err As Exception
                 Try
                     myTrans.Rollback("ModificarFamilia")
-                Catch ex As SqlException
+                Catch ex As Exception
                     If Not myTrans.Connection Is Nothing Then
                         Return False
                     End If
@@ -376,7 +376,7 @@ Public Class formula
             Catch ex As Exception
                 Try
                     myTrans.Rollback("ModificarFamilia")
-                Catch err As SqlException
+                Catch err As Exception
                     If Not myTrans.Connection Is Nothing Then
                         Return False
                     End If
@@ -452,7 +452,7 @@ Public Class formula
         Catch err As Exception
             Try
                 myTrans.Rollback("EliminarFamilia")
-            Catch ex As SqlException
+            Catch ex As Exception
                 If Not myTrans.Connection Is Nothing Then
                     Return False
                 End If
