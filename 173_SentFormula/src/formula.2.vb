@@ -141,7 +141,7 @@ Public Class formula
                         "BEGIN SET @CODIGO = 0 END " & _
                     "ELSE " & _
                         "BEGIN " & _
-                            "SET @CODIGO = (SELECT ISNULL(MAX(CODFORMULA), 0) + 1 FROM PRODUCCIONFORMULA) " & _
+                            "SET @CODIGO = (SELECT ISNULL(MAX(CODFORMULA), 0) + 1 FROM PRODUCCIONFORMULA WITH (UPDLOCK, HOLDLOCK)) " & _
                             "INSERT INTO PRODUCCIONFORMULA(CodFormula, CodUsuario, Codempresa, Codproductoterminado,Fecha, FecGra) VALUES " & _
                                     "(@CODIGO, " & CODUSUARIO & ", '" & CODEMPRESA & "', @PRODUCTO,@FECHA, GETDATE()) " & _
                         "END " & _
@@ -318,7 +318,7 @@ Public Class formula
                     "ELSE " & _
                         "BEGIN " & _
                             "SET @EXISTE = 1 " & _
-                            "SET @CODIGO = (SELECT ISNULL(MAX(CODFORMULA), 0) + 1 FROM PRODUCCIONFORMULA) " & _
+                            "SET @CODIGO = (SELECT ISNULL(MAX(CODFORMULA), 0) + 1 FROM PRODUCCIONFORMULA WITH (UPDLOCK, HOLDLOCK)) " & _
                             "INSERT INTO PRODUCCIONFORMULA(CodFormula, CodUsuario, Codempresa, Codproductoterminado,Fecha, FecGra) VALUES " & _
                                                     "(@CODIGO, " & codusuario & ", '" & CODEMPRESA & "', @PRODUCTO,'" & fecha & "', GETDATE()) " & _
                         "END " & _
