@@ -377,7 +377,7 @@ Public Class CambioTicketFac
 				  "INSERT INTO CAJAINGRESOS(CODINGRESO, TIPOINGRESO, CODUSUARIO, CODEMPRESA, NUMCAJA, CODMONEDA, COTIZACION1, COTIZACION2, VUELTO, FECINGRESO, FECGRA, OBSERVACION, CODCOBRADOR) " &
 				  "VALUES(@CODIGO, 0, " & codusuario & ", " & empcodigo & ", " & nrocaja & ", " & codmoneda & ", @pCotizacion1, @pCotizacion2, " & 0 & ", '" & Now.ToShortDateString & "', GETDATE(), '', " & codcobrador & ") " & vbCrLf &
 				  "INSERT INTO CAJAFACTURASCOBRADAS(CODINGRESO, CODVENTA) VALUES(@CODIGO, " & codfac & ") SELECT @CODIGO AS CODIGO " & vbCrLf &
-				  "INSERT INTO CAJAFORMACOBRO(CODFORMACOBRO,CODINGRESO,CODFORCOBRO,CODMONEDA,COTIZACION1,COTIZACION2,IMPORTE) VALUES (" & 1 & ", @CODIGO, 1 , " & codmoneda & ", @pCotizacion1, @pCotizacion2, " & total & " )"
+				  "INSERT INTO CAJAFORMACOBRO(CODFORMACOBRO,CODINGRESO,CODFORCOBRO,CODMONEDA,COTIZACION1,COTIZACION2,IMPORTE) VALUES (" & 1 & ", @CODIGO, 1 , " & codmoneda & ", @pCotizacion1, @pCotizacion2, " & total.ToString(System.Globalization.CultureInfo.InvariantCulture) & " )"
 			cmd.Parameters.Clear()
 			cmd.Parameters.AddWithValue("@pCotizacion1", If(cotizacion1, ""))
 			cmd.Parameters.AddWithValue("@pCotizacion2", If(cotizacion2, ""))
