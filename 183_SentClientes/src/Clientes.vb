@@ -792,7 +792,7 @@ Partial Public Class Clientes
         resultado = sentFuncion.MaximoMas1("codcliente", "Clientes", cnn)
 
         'si no eligio una cuenta se pasa null a la BD
-        If codplancuenta = 0 Then
+        If Val(codplancuenta) = 0 Then
             codplancuenta = "NULL"
         End If
 
