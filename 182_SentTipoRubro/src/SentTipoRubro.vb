@@ -167,9 +167,11 @@ Public Class SentTipoRubro
         da = New SqlDataAdapter("SELECT CODTIPORUBRO FROM TIPORUBRO WHERE CODEMPRESA = " & codigo_empresa & "", cnn)
         'DataSet
         ds = New DataSet
-        da.Fill(ds)
-
-        cnn.Close()
+        Try
+            da.Fill(ds)
+        Finally
+            cnn.Close()
+        End Try
         Return ds
     End Function
     Public Function DsRecorrerDescripcion(ByVal codigo_de_busqueda As Long, ByVal codigo_empresa As Long) As DataSet
@@ -211,9 +213,12 @@ Public Class SentTipoRubro
         da = New SqlDataAdapter(sql, cnn)
         'DataSet
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
-        cnn.Close()
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+            cnn.Close()
+        End Try
         Return ds
     End Function
     Public Function UltimoNumero(ByVal codEmpresa As Long) As String
