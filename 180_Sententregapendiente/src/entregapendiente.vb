@@ -351,14 +351,14 @@ Public Class entregapendiente
                         sql = ""
                         sql = "INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO, CODSUCURSAL, CANTIDAD, STOCKINICIAL, ULTIMOINVENTARIO, FECGRA) " & _
                                                "VALUES (" & detalles.Rows(item)("Codproducto") & ", " & codigo_sucursal & ", " & _
-                                               "'" & Funcion.Cadenas.Reemplazar(detalles.Rows(item)("Cantidad"), ",", ".") & "' " & "*-1, " & _
+                                               "'" & CStr(detalles.Rows(item)("Cantidad")).Replace(".", "").Replace(",", ".") & "' " & "*-1, " & _
                                                "0" & ", " & _
                                                "'" & fecha_venta & "', " & _
                                                "'" & strFecha & "')"
                     Else
                         sql = ""
                         sql = "UPDATE PRODUCTOSUCURSAL SET " & _
-                              "CANTIDAD = CANTIDAD - '" & Funcion.Cadenas.Reemplazar(detalles.Rows(item)("Cantidad"), ",", ".") & "' " & _
+                              "CANTIDAD = CANTIDAD - '" & CStr(detalles.Rows(item)("Cantidad")).Replace(".", "").Replace(",", ".") & "' " & _
                               "WHERE CODSUCURSAL = " & codigo_sucursal & " AND CODPRODUCTO = " & detalles.Rows(item)("Codproducto") & ""
                     End If
                     cmd.CommandText = sql
