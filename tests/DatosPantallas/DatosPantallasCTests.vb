@@ -57,6 +57,9 @@ Public Class DatosPantallasCTests
                                                             Today.ToShortDateString, 0, "", 0, "", "15/03/1990", 0, 0, 0, 0, 0)
             Assert.True(codigo > 0)
             Assert.Equal(New Date(1990, 3, 15), CDate(Valor("SELECT FECHANACIMIENTO FROM CLIENTES WHERE CODCLIENTE = " & codigo)))
+            ' A company without a customer account (CONPARAMETRO.CUENTATEMPORAL3 NULL) passes it empty: saved with none.
+            Assert.True(datos.InsertarMostrador("M2002", "", "MOSTRADOR", 1, 1, "", 0, 0, 0, 0, "2002", "2002-1", "CALLE", "021", "", "", "", "", 0,
+                                                Today.ToShortDateString, 0, "", 0, "", "15/03/1990", 0, 0, 0, 0, 0) > 0)
             ' ClienteMostradorFE's form changes the data and keeps the number.
             Assert.True(datos.ModificarMostrador(codigo, "ANA", "MOSTRADOR", 1, 1, "0", 0, 0, 0, 0, "2001", "2001-1", "OTRA CALLE", "021", "", "", "m@x.py", "", "0",
                                                  Today.ToShortDateString, "", "0", "", 0, "", 0, 0, 0, 0, 0))
