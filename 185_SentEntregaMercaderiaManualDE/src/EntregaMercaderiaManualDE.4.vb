@@ -64,7 +64,7 @@ Partial Public Class EntregaMercaderiaManualDE
     End Function
 
     ''' <summary>
-    ''' This is close to the query of drDetalleCheck3, but it runs through the shared cmd on sqlc. It
+    ''' This is the same query as drDetalleCheck3, but it runs through the shared cmd on sqlc. It
     ''' fills dtDetalle, which is cleared and returned the same way.
     ''' </summary>
     Public Function DsRecorrerDetalleRemision2(ByVal codigo As Long, ByVal cod_sucursal As Long,
@@ -86,7 +86,7 @@ Partial Public Class EntregaMercaderiaManualDE
             + "INNER JOIN REMISIONDETALLE RED ON RE.CODREMISION=RED.CODREMISION" + vbCrLf _
             + "INNER JOIN PRODUCTOS P ON RED.CODPRODUCTO=P.CODPRODUCTO" + vbCrLf _
             + "INNER JOIN PRESUPUESTOVENTAS V ON V.CODPRESUPUESTO=RE.CODPRESUPUESTO" + vbCrLf _
-            + "INNER JOIN PRESUPUESTOVENTASDETALLE VD ON  V.CODPRESUPUESTO=VD.CODPRESUPUESTO" + vbCrLf _
+            + "LEFT JOIN PRESUPUESTOVENTASDETALLE VD ON  V.CODPRESUPUESTO=VD.CODPRESUPUESTO AND VD.CODPRODUCTO=RED.CODPRODUCTO" + vbCrLf _
             + "WHERE  RE.CODREMISION =" & codigo &
             " AND  RE.CODSUCURSAL = " & cod_sucursal &
             " AND cast(fechaentrega as date) = @fecha GROUP BY RE.CODPRESUPUESTO,RED.CODPRODUCTO,P.CODIGOBARRA " +
@@ -137,7 +137,7 @@ Partial Public Class EntregaMercaderiaManualDE
                + "INNER JOIN REMISIONDETALLE RED ON RE.CODREMISION=RED.CODREMISION" + vbCrLf _
                + "INNER JOIN PRODUCTOS P ON RED.CODPRODUCTO=P.CODPRODUCTO" + vbCrLf _
                + "INNER JOIN PRESUPUESTOVENTAS V ON V.CODPRESUPUESTO=RE.CODPRESUPUESTO" + vbCrLf _
-               + "INNER JOIN PRESUPUESTOVENTASDETALLE VD ON  V.CODPRESUPUESTO=VD.CODPRESUPUESTO" + vbCrLf _
+               + "LEFT JOIN PRESUPUESTOVENTASDETALLE VD ON  V.CODPRESUPUESTO=VD.CODPRESUPUESTO AND VD.CODPRODUCTO=RED.CODPRODUCTO" + vbCrLf _
                + "WHERE  RE.CODREMISION =" & codigo &
                " AND  RE.CODSUCURSAL = " & cod_sucursal &
                " AND cast(fechaentrega as date) = @fecha GROUP BY RE.CODPRESUPUESTO,RED.CODPRODUCTO,P.CODIGOBARRA " +
