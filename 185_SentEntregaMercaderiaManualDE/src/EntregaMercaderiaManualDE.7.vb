@@ -128,10 +128,12 @@ Partial Public Class EntregaMercaderiaManualDE
             While dr.Read
                 pendiente = dr("PENDIENTE")
             End While
+            dr.Close()
             ' Returns Nothing when the query fails, because the Catch swallows the error.
             Return pendiente
         Catch ex As Exception
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
     Public Function insertartransf(ByVal codVenta As Long, ByVal codEmpresa As Long, ByVal codSucursal As Long, ByVal CodComprobante As Integer, ByVal codUsuario As Long, ByVal codcliente As Long, ByVal fechaEntrega As String, ByVal detalles As DataTable, ByVal codigo_ip2 As String, ByVal NuevaEntrega As Boolean, ByVal NumeroRemision As String, ByVal FechaTermino As String, ByVal codVehiculo As Long, ByVal codChofer As Long, ByVal direccion As String, ByVal codcomprobante_remision As Long, ByVal codigo_ordentransfer As String, ByVal nroFactFlete As String, ByVal kmsRecorridos As String, ByVal precioFlete As String, ByVal ivaFlete As String, ByVal numsucursalpertenece As String, ByVal NroTimbradofac As String, ByVal nroTimbrado As String, ByVal IpMaquina As String, ByVal tipoemision As Integer, ByVal fechainicio_validez As String, ByVal serie As String, ByVal codresponsablecosto As Long, ByVal codresponsableremision As Long, ByVal codcondicionnegociacion As Long) As Long
