@@ -277,6 +277,7 @@ Partial Public Class EntregaMercaderiaManualDE
             Catch ex As Exception
                 ' Returning here skips the commit below.
                 MsgBox(ex.ToString)
+                ser.Cerrar(cnn)
                 Return 0
             End Try
         End If
@@ -291,6 +292,7 @@ Partial Public Class EntregaMercaderiaManualDE
         ' The header, the detail lines and the stock changes become visible only here, all at
         ' once.
         myTrans.Commit()
+        ser.Cerrar(cnn)
         Return codRemision
     End Function
 
@@ -499,6 +501,7 @@ Partial Public Class EntregaMercaderiaManualDE
             Catch ex As Exception
                 ' Returning here skips the commit below.
                 MsgBox(ex.ToString)
+                ser.Cerrar(cnn)
                 Return 0
             End Try
         End If
@@ -508,6 +511,7 @@ Partial Public Class EntregaMercaderiaManualDE
         End If
         ' The header and the detail lines become visible only here, all at once.
         myTrans.Commit()
+        ser.Cerrar(cnn)
         Return codRemision
     End Function
 
