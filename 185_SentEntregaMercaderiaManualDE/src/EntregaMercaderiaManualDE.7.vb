@@ -348,6 +348,7 @@ Partial Public Class EntregaMercaderiaManualDE
                 Next i
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                ser.Cerrar(cnn)
                 Return 0
             End Try
         End If
@@ -359,6 +360,7 @@ Partial Public Class EntregaMercaderiaManualDE
             Return 0
         Else
             tr.Commit()
+            ser.Cerrar(cnn)
             ' Returns the CODREMISION of the note that was just saved.
             Return template
 
