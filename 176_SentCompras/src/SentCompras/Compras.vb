@@ -446,7 +446,7 @@ Partial Public Class Compras
                                 "		AND CODPRODUCTO = @CODPRODUCTO " &
                                 "		AND CODEMPRESA = @CODEMPRESA) " &
                                 "	BEGIN " &
-                                "		UPDATE PRECIO SET PRECIOVENTA = ROUND(@PRECIOVENTA * " & cotizacion1 & " / @COTIZACION, 5) " &
+                                "		UPDATE PRECIO SET PRECIOVENTA = ROUND(@PRECIOVENTA * " & cotizacion1 & " / @COTIZACION, " & canDecimales & ") " &
                                 "		WHERE CODTIPOCLIENTE = @CODTIPOCLIENTE " &
                                 "		AND CODSUCURSAL = @CODSUCURSAL " &
                                 "		AND CODPRODUCTO = @CODPRODUCTO " &
