@@ -355,7 +355,8 @@ Partial Public Class Compras
 
             Dim cant_ordencompra As Long
 
-            cant_ordencompra = funcion.Maximo("CODDETORDEN", "COMPRASORDENCOMPRA")
+            cmd.CommandText = "SELECT ISNULL(MAX(CODDETORDEN),0) FROM COMPRASORDENCOMPRA WITH (UPDLOCK, HOLDLOCK)"
+            cant_ordencompra = CLng(cmd.ExecuteScalar())
             If cant_ordencompra = 0 Then
                 cant_ordencompra = 1
             Else
