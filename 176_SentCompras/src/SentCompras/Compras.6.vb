@@ -465,7 +465,8 @@ Partial Public Class Compras
 
 
             '''' INSERTAR COMPRAS ORDENCOMPRA  
-            codpagocheque = Maximo("CODDETORDEN", "COMPRASORDENCOMPRA")
+            cmd.CommandText = "SELECT ISNULL(MAX(CODDETORDEN),0) FROM COMPRASORDENCOMPRA WITH (UPDLOCK, HOLDLOCK)"
+            codpagocheque = CLng(cmd.ExecuteScalar())
             If codpagocheque = 0 Then
                 codpagocheque = 1
             Else
