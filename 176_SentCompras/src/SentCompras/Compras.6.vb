@@ -37,6 +37,8 @@ Partial Public Class Compras
                 cod = Validar_Tabla("CODRETEN", "PAGORETENCION", "NUMRETEN", (detRetencion.Rows(lc).Item("NUMERORET")), codigo_empresa & " AND ((YEAR([FECHA])= " & Date.Parse(detRetencion.Rows(lc).Item("FECHARET")).Year & " AND MONTH([FECHA]) < '4') OR (YEAR([FECHA])+1 = " & Date.Parse(detRetencion.Rows(lc).Item("FECHARET")).Year & " AND MONTH([FECHA]) > '3')) AND CODSUCURSAL = " & codigo_sucursal & "  AND CODCOMPROBANTE = " & Val(detRetencion.Rows(lc).Item("CODCOMPROBANTERET")) & " ")
             End If
             If cod > 0 Then
+                myTrans.Rollback("InsertarCompra")
+                ser.Cerrar(sqlc)
                 Return 0
             End If
         Next
@@ -156,7 +158,7 @@ Partial Public Class Compras
                         sql = sql & " UPDATE PRECIO SET PRECIOVENTA = " & costo.Replace(",", ".") & " WHERE CODPRODUCTO = " & detalles.Rows(f).Item("Codproducto") & " AND CODLISTA = 1 " & vbCrLf
                     Else
                         sql = sql & " INSERT INTO  PRECIO (CODTIPOCLIENTE,CODSUCURSAL,CODPRIORIDAD,CODPRODUCTO,CODMONEDA,CODUSUARIO,CODEMPRESA,PRECIOVENTA,CODLISTA,PORCENTAJE,CODLISTABASE,REDONDEO,ESTADO,FECGRA) " & _
-                                    "VALUES(" & 1 & ", " & 1 & ", " & 1 & ", " & detalles.Rows(f).Item("Codproducto") & ", " & monedaPRE & ", " & codigo_usuario & ", " & 1 & ", " & costo.Replace(",", ".") & ", " & 1 & ", " & 0 & ", Null, " & 0 & ", " & 1 & ", getdate()) " & vbCrLf
+                                    "VALUES(" & 1 & ", " & 1 & ", " & 1 & ", " & detalles.Rows(f).Item("Codproducto") & ", " & monedaPRE & ", " & codigo_usuario & ", " & codigo_empresa & ", " & costo.Replace(",", ".") & ", " & 1 & ", " & 0 & ", Null, " & 0 & ", " & 1 & ", getdate()) " & vbCrLf
                     End If
                 End If
 
