@@ -564,7 +564,7 @@ Partial Public Class Compras
                                 "		AND CODPRODUCTO = @CODPRODUCTO " & _
                                 "		AND CODEMPRESA = @CODEMPRESA) " & _
                                 "	BEGIN " & _
-                                "		UPDATE PRECIO SET PRECIOVENTA = ROUND(@PRECIOVENTA * " & cotizacion1 & " / @COTIZACION, 5) " & _
+                                "		UPDATE PRECIO SET PRECIOVENTA = ROUND(@PRECIOVENTA * " & cotizacion1 & " / @COTIZACION, " & canDecimales & ") " & _
                                 "		WHERE CODTIPOCLIENTE = @CODTIPOCLIENTE " & _
                                 "		AND CODSUCURSAL = @CODSUCURSAL " & _
                                 "		AND CODPRODUCTO = @CODPRODUCTO " & _
