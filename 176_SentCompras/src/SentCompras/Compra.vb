@@ -163,6 +163,23 @@ Public Class Compra
                 cmd.ExecuteNonQuery()
             Next
 
+            Dim importecuota As String
+            For i = 0 To detpaganza.Rows.Count - 1
+                importecuota = detpaganza.Rows(i).Item("importe")
+                importecuota = importecuota.Replace(".", "")
+                importecuota = importecuota.Replace(",", ".")
+                sql = "INSERT INTO FACTURAPAGAR(CODCOMPRA, NUMEROCUOTA, CODUSUARIO," & _
+                " CODEMPRESA, FECHAVCTO, IMPORTECUOTA, SALDOCUOTA, FECGRA) VALUES (" & codcompras & ", " & _
+                "@pCuota, " & codigo_usuario & ", " & codigo_empresa & ", @pVencimiento, " & _
+                "@pImporteCuota, @pImporteCuota, '" & strFecha & "')"
+                cmd.Parameters.Clear()
+                cmd.Parameters.AddWithValue("@pCuota", detpaganza.Rows(i).Item("cuota"))
+                cmd.Parameters.AddWithValue("@pVencimiento", "" & detpaganza.Rows(i).Item("vencimiento"))
+                cmd.Parameters.AddWithValue("@pImporteCuota", importecuota)
+                cmd.CommandText = sql
+                cmd.ExecuteNonQuery()
+            Next
+
             myTrans.Commit()
             Return codcompras
         Catch ex As Exception
@@ -500,9 +517,10 @@ Public Class Compra
             sql = ""
             ' NUMCOMPRA is written from numero_compra as given. The DETPC counter is not touched
             ' on a change.
-            sql = "UPDATE COMPRAS SET CODMONEDA = " & codigo_moneda & ", CODUSUARIO = " & codigo_usuario & ", CODSUCURSAL = " & codigo_sucursal & ", CODPROVEEDOR = " & codigo_proveedor & ", CODCOMPROBANTE = " & codigo_comprobante & ", NUMCOMPRA = @pNumCompra, FECHACOMPRA = '" & fecha_compra & "', COTIZACION1 = @pCotizacion1, COTIZACION2 = @pCotizacion2, TOTALEXENTA = @pTotalExenta, TOTALGRAVADA = @pTotalGravada, TOTALIVA = @pTotalIva, TOTALCOMPRA = @pTotalCompra, TOTALDESCUENTO = @pTotalDescuento, FECGRA = '" & strFecha & "' WHERE CODCOMPRA = " & cod_compra & ""
+            sql = "UPDATE COMPRAS SET CODMONEDA = " & codigo_moneda & ", CODUSUARIO = " & codigo_usuario & ", CODSUCURSAL = " & codigo_sucursal & ", CODPROVEEDOR = " & codigo_proveedor & ", CODCOMPROBANTE = " & codigo_comprobante & ", NUMCOMPRA = @pNumCompra, FECHACOMPRA = '" & fecha_compra & "', NUMRESPONSABLE = @pNumResponsable, COTIZACION1 = @pCotizacion1, COTIZACION2 = @pCotizacion2, TOTALEXENTA = @pTotalExenta, TOTALGRAVADA = @pTotalGravada, TOTALIVA = @pTotalIva, TOTALCOMPRA = @pTotalCompra, TOTALDESCUENTO = @pTotalDescuento, FECGRA = '" & strFecha & "' WHERE CODCOMPRA = " & cod_compra & ""
             cmd.Parameters.Clear()
             cmd.Parameters.AddWithValue("@pNumCompra", If(numero_compra, ""))
+            cmd.Parameters.AddWithValue("@pNumResponsable", If(numresponsable, ""))
             cmd.Parameters.AddWithValue("@pCotizacion1", cotizacion1)
             cmd.Parameters.AddWithValue("@pCotizacion2", cotizacion2)
             cmd.Parameters.AddWithValue("@pTotalExenta", total_exenta)
@@ -723,8 +741,8 @@ Public Class Compra
     End Function
 
     ''' <summary>
-    ''' The returned reader keeps cnn open. ExecuteReader is called without CloseConnection, so
-    ''' closing the reader alone does not close the connection.
+    ''' The returned reader keeps cnn open. ExecuteReader is called with CloseConnection, so
+    ''' closing the reader also closes the connection.
     ''' </summary>
     Function drDetalle(ByVal codigo_compra As Long) As SqlDataReader
         ser = New ABD
@@ -740,7 +758,7 @@ Public Class Compra
                 "where c.codcompra = " & codigo_compra & " and c.codproducto = p.codproducto"
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader()
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return (dr)
         Finally
 
@@ -749,7 +767,7 @@ Public Class Compra
     End Function
 
     ''' <summary>
-    ''' Same as drDetalle: the caller owns the open reader and its connection.
+    ''' Same as drDetalle: closing the returned reader also closes its connection.
     ''' </summary>
     Function drfacpag(ByVal codigo_compra As Long) As SqlDataReader
         ser = New ABD
@@ -762,7 +780,7 @@ Public Class Compra
 
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader()
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return (dr)
         Finally
 
