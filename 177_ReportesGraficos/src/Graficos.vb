@@ -198,7 +198,7 @@ Public Class Graficos
             cmd.CommandText = sql
             dr = cmd.ExecuteReader
 
-            Dim i As Byte = 0
+            Dim i As Integer = 0
             While dr.Read
                 row = ds.Tables("Detalle").NewRow
 
