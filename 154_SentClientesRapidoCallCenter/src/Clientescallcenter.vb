@@ -1063,9 +1063,7 @@ ISNULL(C.CODCLIENTE_ASOCIADO,0) AS CODCLIENTE_ASOCIADO
         m_cnn = Me.ser.Abrir()
         Dim cmd As SqlCommand = m_cnn.CreateCommand()
 
-        ' codCliente is taken before the transaction starts. The detail rows below are linked to
-        ' the client given in numcliente.
-        Dim codCliente As Long = m_sentFuncion.MaximoMas1("codcliente", "Clientes", m_cnn)
+        ' The detail rows below are linked to the client given in numcliente.
         Dim codciudad_paciente As Long = m_sentFuncion.Validar_Tabla("CODCIUDAD", "TAMIZAJE", "CODTAMIZAJE", codtamizaje, codempresa)
         If mayorista = -1 Then mayorista = 1
 
