@@ -482,8 +482,6 @@ Partial Public Class VentasDistribuidora
         End If
         Try
             cmd.CommandText = sql
-            cmd.CommandType = CommandType.Text
-            cmd.Parameters.Clear()
             cmd.Connection = sqlc
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDetalle)
