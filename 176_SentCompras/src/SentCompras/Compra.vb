@@ -163,22 +163,7 @@ Public Class Compra
                 cmd.ExecuteNonQuery()
             Next
 
-            Dim importecuota As String
-            For i = 0 To detpaganza.Rows.Count - 1
-                importecuota = detpaganza.Rows(i).Item("importe")
-                importecuota = importecuota.Replace(".", "")
-                importecuota = importecuota.Replace(",", ".")
-                sql = "INSERT INTO FACTURAPAGAR(CODCOMPRA, NUMEROCUOTA, CODUSUARIO," & _
-                " CODEMPRESA, FECHAVCTO, IMPORTECUOTA, SALDOCUOTA, FECGRA) VALUES (" & codcompras & ", " & _
-                "@pCuota, " & codigo_usuario & ", " & codigo_empresa & ", @pVencimiento, " & _
-                "@pImporteCuota, @pImporteCuota, '" & strFecha & "')"
-                cmd.Parameters.Clear()
-                cmd.Parameters.AddWithValue("@pCuota", detpaganza.Rows(i).Item("cuota"))
-                cmd.Parameters.AddWithValue("@pVencimiento", "" & detpaganza.Rows(i).Item("vencimiento"))
-                cmd.Parameters.AddWithValue("@pImporteCuota", importecuota)
-                cmd.CommandText = sql
-                cmd.ExecuteNonQuery()
-            Next
+            InsertarCuotas(cmd, detpaganza, codcompras, codigo_usuario, codigo_empresa)
 
             myTrans.Commit()
             Return codcompras
@@ -600,27 +585,7 @@ Public Class Compra
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
-            Dim importecuota As String
-            For i = 0 To detpaganza.Rows.Count - 1
-                importecuota = detpaganza.Rows(i).Item("importe")
-                importecuota = importecuota.Replace(".", "")
-                importecuota = importecuota.Replace(",", ".")
-                sql = ""
-                ' SALDOCUOTA starts equal to IMPORTECUOTA: the same parameter fills both. An
-                ' importe of "1.500.000" is sent as "1500000".
-                sql = "INSERT INTO FACTURAPAGAR(CODCOMPRA, NUMEROCUOTA, CODUSUARIO," & _
-                " CODEMPRESA, FECHAVCTO, IMPORTECUOTA, SALDOCUOTA, FECGRA) VALUES (" & cod_compra & ", " & _
-                "@pCuota, " & codigo_usuario & ", " & _
-                "" & codigo_empresa & ", @pVencimiento, " & _
-                "@pImporteCuota, @pImporteCuota, '" & strFecha & "')"
-                cmd.Parameters.Clear()
-                cmd.Parameters.AddWithValue("@pCuota", detpaganza.Rows(i).Item("cuota"))
-                ' Concatenating with "" turns a DBNull vencimiento into an empty string.
-                cmd.Parameters.AddWithValue("@pVencimiento", "" & detpaganza.Rows(i).Item("vencimiento"))
-                cmd.Parameters.AddWithValue("@pImporteCuota", importecuota)
-                cmd.CommandText = sql
-                cmd.ExecuteNonQuery()
-            Next i
+            InsertarCuotas(cmd, detpaganza, cod_compra, codigo_usuario, codigo_empresa)
 
 
             myTrans.Commit()
@@ -640,6 +605,30 @@ Public Class Compra
         End Try
 
     End Function
+    ''' <summary>Writes one FACTURAPAGAR row per instalment of detpaganza for the purchase, on cmd and its transaction.</summary>
+    Private Sub InsertarCuotas(ByVal cmd As SqlCommand, ByVal detpaganza As DataTable, ByVal cod_compra As Long, ByVal codigo_usuario As Long, ByVal codigo_empresa As Long)
+        Dim importecuota As String
+        For i As Integer = 0 To detpaganza.Rows.Count - 1
+            importecuota = detpaganza.Rows(i).Item("importe")
+            importecuota = importecuota.Replace(".", "")
+            importecuota = importecuota.Replace(",", ".")
+            sql = ""
+            ' SALDOCUOTA starts equal to IMPORTECUOTA: the same parameter fills both. An
+            ' importe of "1.500.000" is sent as "1500000".
+            sql = "INSERT INTO FACTURAPAGAR(CODCOMPRA, NUMEROCUOTA, CODUSUARIO," & _
+            " CODEMPRESA, FECHAVCTO, IMPORTECUOTA, SALDOCUOTA, FECGRA) VALUES (" & cod_compra & ", " & _
+            "@pCuota, " & codigo_usuario & ", " & _
+            "" & codigo_empresa & ", @pVencimiento, " & _
+            "@pImporteCuota, @pImporteCuota, '" & strFecha & "')"
+            cmd.Parameters.Clear()
+            cmd.Parameters.AddWithValue("@pCuota", detpaganza.Rows(i).Item("cuota"))
+            ' Concatenating with "" turns a DBNull vencimiento into an empty string.
+            cmd.Parameters.AddWithValue("@pVencimiento", "" & detpaganza.Rows(i).Item("vencimiento"))
+            cmd.Parameters.AddWithValue("@pImporteCuota", importecuota)
+            cmd.CommandText = sql
+            cmd.ExecuteNonQuery()
+        Next i
+    End Sub
     Function DsRecorrerCodigo(ByVal codigo_empresa As Long) As DataSet
         cnn = New SqlConnection
         cnn = ser.Abrir
