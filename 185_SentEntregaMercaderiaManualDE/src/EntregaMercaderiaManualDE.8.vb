@@ -124,6 +124,7 @@ Partial Public Class EntregaMercaderiaManualDE
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
 
         Finally
 
