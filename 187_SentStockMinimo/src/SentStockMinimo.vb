@@ -552,6 +552,8 @@ Public Class SentStockMinimo
                 dr.Close()
                 ser.Cerrar(sqlc)
             End Try
+        Catch ex As Exception
+            ser.Cerrar(sqlc)
         Finally
         End Try
         Return False
@@ -583,6 +585,8 @@ Public Class SentStockMinimo
                 dr.Close()
                 ser.Cerrar(sqlc)
             End Try
+        Catch ex As Exception
+            ser.Cerrar(sqlc)
         Finally
         End Try
         Return False
@@ -619,7 +623,7 @@ Public Class SentStockMinimo
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            ser.Abrir(sqlc)
+            ser.Cerrar(sqlc)
         End Try
         Return dt
     End Function
@@ -679,7 +683,7 @@ Public Class SentStockMinimo
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            ser.Abrir(sqlc)
+            ser.Cerrar(sqlc)
         End Try
         Return dt
     End Function
