@@ -335,7 +335,7 @@ Partial Public Class Hechauka
               " 0 AS  VALORIVA ,'' AS NROTIMBRADO" & _
               " FROM PROVEEDOR PR INNER JOIN CONCOMPRAS C ON PR.CODPROVEEDOR = C.CODPROVEEDOR " & _
               " WHERE C.CODCOMPRA IS NULL AND (ISNULL(C.TIPOOPERACION,0) = 2 OR ISNULL(C.TIPOOPERACION,0) = 3) " & _
-              " AND C.CODCOMPRA NOT IN(SELECT CODCOMPRA FROM PAGORETENFACTURA) " & _
+              " AND NOT EXISTS(SELECT 1 FROM PAGORETENFACTURA PRF WHERE PRF.CODCOMPRA = C.CODCOMPRA) " & _
               " AND C.FECCOMPROBANTE BETWEEN @FECHA1 AND @FECHA2 " & _
               " ORDER BY TIPO "
 
@@ -395,8 +395,9 @@ Partial Public Class Hechauka
             da.Fill(dt)
 
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
-            ' Any error leaves dt empty or partial and is not reported to the caller.
+            ' Any error is shown and leaves dt empty or partial.
             ser.Cerrar(cnn)
         End Try
 
