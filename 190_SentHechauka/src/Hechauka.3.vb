@@ -64,14 +64,14 @@ Partial Public Class Hechauka
         sql = sql + "  " + vbCrLf
         sql = sql + " ),0) " + vbCrLf
         sql = sql + " + " + vbCrLf
-        sql = sql + " ISNULL((SELECT COUNT(*) FROM DEVOLUCIONCOMPRA WHERE FECHADEVOLUCION BETWEEN @FECHA1 AND @FECHA2),0) " + vbCrLf
+        sql = sql + " ISNULL((SELECT COUNT(*) FROM DEVOLUCIONCOMPRA WHERE FECHADEVOLUCION BETWEEN @FECHA1 AND @FECHA2 AND CODEMPRESA = @CODEMPRESA),0) " + vbCrLf
         sql = sql + " AS CANTIDADREGISTROS, " + vbCrLf
-        sql = sql + "   ISNULL((SELECT LTRIM(RTRIM(STR(SUM((IMPORTEGRABADA+IMPORTEEXENTA)*COTIZACION1),20,0)))  " + vbCrLf
+        sql = sql + "   LTRIM(RTRIM(STR(ISNULL((SELECT SUM((IMPORTEGRABADA+IMPORTEEXENTA)*COTIZACION1)  " + vbCrLf
         sql = sql + " FROM CONVENTAS V INNER JOIN TIPOCOMPROBANTE TC ON TC.CODCOMPROBANTE = V.CODCOMPROBANTE " + vbCrLf
         sql = sql + " WHERE ANULADO = 0 AND FECCOMPROBANTE BETWEEN @FECHA1 AND @FECHA2 " & ComprobantesVentas & " ),0) " + vbCrLf
         sql = sql + " + " + vbCrLf
-        sql = sql + " ISNULL((SELECT LTRIM(RTRIM(STR(SUM((TOTALDEVOLUCION)* COTIZACION1),20,0)))  " + vbCrLf
-        sql = sql + " FROM DEVOLUCIONCOMPRA WHERE FECHADEVOLUCION BETWEEN @FECHA1 AND @FECHA2),0) " + vbCrLf
+        sql = sql + " ISNULL((SELECT SUM((TOTALDEVOLUCION)* COTIZACION1)  " + vbCrLf
+        sql = sql + " FROM DEVOLUCIONCOMPRA WHERE FECHADEVOLUCION BETWEEN @FECHA1 AND @FECHA2 AND CODEMPRESA = @CODEMPRESA),0),20,0))) " + vbCrLf
         sql = sql + " AS MONTOTOTAL, " + vbCrLf
         sql = sql + " 1 AS TIPOTRANSACCION, " + vbCrLf
         sql = sql + " 1 AS TIPODOCUMENTO, " + vbCrLf
