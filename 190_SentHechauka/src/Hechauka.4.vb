@@ -7,8 +7,8 @@ Partial Public Class Hechauka
 #Region "RESOLUCION90/2016 COMPRAS"
     ''' <summary>
     ''' Returns one row per purchase invoice, customer return or direct ledger entry dated from
-    ''' Fecha1 to Fecha2, with 22 columns in a fixed order. Only Fecha1 and Fecha2 are sent to the
-    ''' query.
+    ''' Fecha1 to Fecha2, with 22 columns in a fixed order. Only codempresa, Fecha1 and Fecha2 are
+    ''' sent to the query.
     ''' </summary>
     Public Function CargarResolucion90Compras(codempresa As Long, Tiporeporte As Integer, Fecha1 As String, Fecha2 As String, condicionComprobantes As String, condicionProveedores As String) As DataTable
         ' A new table is created on each call, so rows from an earlier run never carry over.
@@ -24,11 +24,10 @@ Declare @FECHA1 DATETIME
 Declare @FECHA2 DATETIME
  SET @FECHA1 = CAST(@PFECHA1 AS DATETIME) 
  SET @FECHA2 = CAST(@PFECHA2 AS DATETIME) 
-Set @CODEMPRESA = 1 
+Set @CODEMPRESA = @PCODEMPRESA 
 Select 2 As _1_TIPO,
 ---------------------------------------------------------------------------------------------------
 Case 
-WHEN ISNULL(PR.CODIDENTIFICACION,0) = 0 THEN 11  
 WHEN ISNULL(PR.CODIDENTIFICACION,0) <> 0 THEN ISNULL(PR.CODIDENTIFICACION,0)
 WHEN LTRIM(RTRIM(PR.RUC)) = '' THEN 12  
 WHEN LTRIM(RTRIM(PR.RUC)) <> ''THEN 11  
@@ -74,7 +73,7 @@ Case WHEN ISNULL(CO.MODALIDADPAGO,1) =0 THEN 1 ELSE 2 END  AS _13_CONDICIONCOMPR
 ---------------------------------------------------------------------------------------------------
 Case WHEN ISNULL((SELECT RTRIM(SIMBOLO) FROM MONEDA MM WHERE MM.CODMONEDA=CO.CODMONEDA),'GS')='GS' THEN 'N' ELSE 'S' END AS _14_MONEXTRANJERA,
 ---------------------------------------------------------------------------------------------------
-Case WHEN ISNULL(C.IMPUTAIVA,0)=0  THEN 'S' ELSE 'S' END AS _15_IMPUTAIVA,
+Case WHEN ISNULL(C.IMPUTAIVA,0)=0  THEN 'N' ELSE 'S' END AS _15_IMPUTAIVA,
 ---------------------------------------------------------------------------------------------------
 Case WHEN ISNULL(C.IMPUTAIRE,0)=0  THEN 'N' ELSE 'S' END AS _16_IMPUTAIRE,
 ---------------------------------------------------------------------------------------------------
@@ -102,7 +101,7 @@ Else 11  End As _2_TIPO_IDENTIFICACION,
 ---------------------------------------------------------------------------------------------------
  Case 
 -- WHEN C.TIPODOCUMENTO= 4 THEN 'X' 
- WHEN LTRIM(RTRIM(CLI.RUC)) <> '' THEN SUBSTRING(RTRIM(LTRIM(CLI.RUC)),1,LEN(RTRIM(LTRIM(CLI.RUC))) - 2) 
+ WHEN LEN(LTRIM(RTRIM(CLI.RUC))) >= 2 THEN SUBSTRING(RTRIM(LTRIM(CLI.RUC)),1,LEN(RTRIM(LTRIM(CLI.RUC))) - 2) 
  WHEN LTRIM(RTRIM(CLI.RUC)) = '' AND LTRIM(RTRIM(CLI.NUMCEDULA)) <> '' THEN LTRIM(RTRIM(CLI.NUMCEDULA))
  End As _3_RUC,
  --------------------------------------------------------------------------------------------------
@@ -136,17 +135,17 @@ INNER Join IVA I ON DVD.IVA = I.PORCENTAJEIVA And I.CODEMPRESA = P.CODEMPRESA
 WHERE DVD.CODDEVOLUCION = DV.CODDEVOLUCION And DVD.IVA = 10), 0) * DV.COTIZACION1),20,0))) AS TOTALIVA10,
 ---------------------------------------------------------------------------------------------------
 LTrim(RTrim(Str((ISNULL((
-SELECT SUM((DVD.PRECIOBRUTO * DVD.CANTIDADDEVUELTA) - (DVD.PRECIOBRUTO * DVD.CANTIDADDEVUELTA / I.COHEFICIENTE * I.PORCENTAJEIVA / 100)) 
+SELECT SUM((DVD.PRECIOBRUTO * DVD.CANTIDADDEVUELTA) - (DVD.PRECIOBRUTO * DVD.CANTIDADDEVUELTA * DVD.[DESC] / 100)) 
 From DEVOLUCIONDETALLE DVD 
 INNER Join PRODUCTOS P ON DVD.CODPRODUCTO = P.CODPRODUCTO 
-INNER Join IVA I ON DVD.IVA = I.PORCENTAJEIVA 
+INNER Join IVA I ON DVD.IVA = I.PORCENTAJEIVA And I.CODEMPRESA = P.CODEMPRESA 
 WHERE DVD.CODDEVOLUCION = DV.CODDEVOLUCION And DVD.IVA = 5), 0) * DV.COTIZACION1),20,0))) AS _10_TOTALCOMPRA5,
 ---------------------------------------------------------------------------------------------------
 LTrim(RTrim(Str((ISNULL((
 SELECT SUM(DVD.PRECIOBRUTO * DVD.CANTIDADDEVUELTA / I.COHEFICIENTE * I.PORCENTAJEIVA / 100) 
 From DEVOLUCIONDETALLE DVD 
 INNER Join PRODUCTOS P ON DVD.CODPRODUCTO = P.CODPRODUCTO 
-INNER Join IVA I ON DVD.IVA = I.PORCENTAJEIVA 
+INNER Join IVA I ON DVD.IVA = I.PORCENTAJEIVA And I.CODEMPRESA = P.CODEMPRESA 
 WHERE DVD.CODDEVOLUCION = DV.CODDEVOLUCION And DVD.IVA = 5), 0) * DV.COTIZACION1),20,0))) AS TOTALIVA5, 
 ---------------------------------------------------------------------------------------------------
 LTrim(RTrim(Str(ISNULL(DV.TOTALEXENTA * DV.COTIZACION1, 0), 20, 0))) As IMPORTEEXENTA, 
@@ -204,11 +203,11 @@ ISNULL(RTrim(CO.NROTIMBRADO),'') AS _7_NROTIMBRADO,
 --------------------------------------------------------------------------------------------------- 
 dbo.fnNumeroFactura(C.CODCONCOMPRA) As _8_NUMCOMPRA, 
 --------------------------------------------------------------------------------------------------- 
-CAST(Str((CO.TOTALGRAVADA * CO.COTIZACION1), 20, 0) AS INTEGER) + CAST(Str((CO.TOTALIVA * CO.COTIZACION1), 20, 0) AS INTEGER) As _9_TOTALCOMPRA10,  
+CAST(Str((CO.TOTALGRAVADA * CO.COTIZACION1), 20, 0) AS BIGINT) + CAST(Str((CO.TOTALIVA * CO.COTIZACION1), 20, 0) AS BIGINT) As _9_TOTALCOMPRA10,  
 -------------------------------------------------------------------------------------------------- 
 Str((CO.TOTALIVA * CO.COTIZACION1), 20, 0) As TOTALIVA10,  
 --------------------------------------------------------------------------------------------------- 
- ISNULL((SELECT LTRIM(RTRIM(STR(SUM((M.IMPORTE/1.05)*CC.COTIZACION1),20,0))) FROM MAGICIVA M, CONCOMPRAS CC 
+ ISNULL((SELECT LTRIM(RTRIM(STR(SUM((M.IMPORTE)*CC.COTIZACION1),20,0))) FROM MAGICIVA M, CONCOMPRAS CC 
  WHERE M.CODCONCOMPRA = CC.CODCONCOMPRA And CC.CODCONCOMPRA = C.CODCONCOMPRA  
  And M.CODIVA IN(SELECT CODIVA FROM IVA WHERE NUMIVA = '5' AND CODEMPRESA = @CODEMPRESA)),0) AS _10_TOTALCOMPRA5,  
 --------------------------------------------------------------------------------------------------- 
@@ -254,6 +253,7 @@ And  TC.TXT =1
             ' accept.
             cmd.Parameters.AddWithValue("@PFECHA1", If(Fecha1, ""))
             cmd.Parameters.AddWithValue("@PFECHA2", If(Fecha2, ""))
+            cmd.Parameters.AddWithValue("@PCODEMPRESA", codempresa)
             da = New SqlDataAdapter(cmd)
             ' Fill opens the connection if it is closed and adds the union's columns to dt.
             da.Fill(dt)
