@@ -36,7 +36,7 @@ Declare @FECHA2 DATETIME, @CODCLIENTEGENERAL NUMERIC
 Set @TIPOREPORTE = 1  
 Set @TIPOINFORMACION = 911  
 Set @CODIGOFORMULARIO = 211 
-Set @CODEMPRESA = 1 
+Set @CODEMPRESA = @PCODEMPRESA 
 Select 
  1 AS _1_TIPO,  
 ---------------------------------------------------------------------------------------------------
@@ -47,11 +47,11 @@ Select
 --WHEN CLI.CLIENTEEXENTO=1 THEN 16
 --Else 'ND' End As _2_TIPO_IDENTIFICACION,
 Case                                                                                                         
-WHEN ISNULL(CLI.CODIDENTIFICACION,0) <> 0 THEN ISNULL(CLI.CODIDENTIFICACION,0)                               
-WHEN LTRIM(RTRIM(CLI.NUMCEDULA)) <> '' THEN 12                                                               
-WHEN LTRIM(RTRIM(CLI.RUC)) = '' AND LTRIM(RTRIM(CLI.NUMCEDULA)) = '' OR LTRIM(RTRIM(CLI.RUC)) = 'X' THEN 15  
-WHEN LTRIM(RTRIM(CLI.RUC)) <> '' THEN 11                                                                     
-WHEN CLI.CLIENTEEXENTO=1 THEN 16                                                                             
+WHEN ISNULL(CLI.CODIDENTIFICACION,0) <> 0 THEN CAST(ISNULL(CLI.CODIDENTIFICACION,0) AS VARCHAR(10))          
+WHEN LTRIM(RTRIM(CLI.NUMCEDULA)) <> '' THEN '12'                                                             
+WHEN LTRIM(RTRIM(CLI.RUC)) = '' AND LTRIM(RTRIM(CLI.NUMCEDULA)) = '' OR LTRIM(RTRIM(CLI.RUC)) = 'X' THEN '15'
+WHEN LTRIM(RTRIM(CLI.RUC)) <> '' THEN '11'                                                                   
+WHEN CLI.CLIENTEEXENTO=1 THEN '16'                                                                           
 Else 'ND' End As _2_TIPO_IDENTIFICACION,
 --------------------------------------------------------------------------------------------------- 
  --Case  
@@ -121,17 +121,17 @@ UNION all
    Select 
 1 AS _1_TIPO,  
 ------------------------------------------------------------------------------------------------------------  
-Case  
+CAST(Case  
 WHEN ISNULL(CLI.CODIDENTIFICACION,0) = 0 THEN 11    
 WHEN ISNULL(CLI.CODIDENTIFICACION,0) <> 0 THEN ISNULL(CLI.CODIDENTIFICACION,0) 
 WHEN LTRIM(RTRIM(CLI.RUC)) = '' THEN 12   
 WHEN LTRIM(RTRIM(CLI.RUC)) <> ''THEN 11   
 WHEN CLI.EXENTO=1 THEN 16 
-Else 11  End As _2_TIPO_IDENTIFICACION, 
+Else 11  End AS VARCHAR(10)) As _2_TIPO_IDENTIFICACION, 
 -------------------------------------------------------------------------------------------------------------  
  Case  
  WHEN ISNULL(CLI.CODIDENTIFICACION,0)= 15 THEN 'X'  
- WHEN LTRIM(RTRIM(CLI.RUC)) <> '' THEN SUBSTRING(RTRIM(LTRIM(CLI.RUC)),1,LEN(RTRIM(LTRIM(CLI.RUC))) - 2)  
+ WHEN LTRIM(RTRIM(CLI.RUC)) <> '' THEN CASE WHEN LEN(RTRIM(LTRIM(CLI.RUC))) >= 2 THEN SUBSTRING(RTRIM(LTRIM(CLI.RUC)),1,LEN(RTRIM(LTRIM(CLI.RUC))) - 2) ELSE RTRIM(LTRIM(CLI.RUC)) END  
  WHEN LTRIM(RTRIM(CLI.RUC)) = '' AND LTRIM(RTRIM(CLI.NUMCEDULA)) <> '' THEN LTRIM(RTRIM(CLI.NUMCEDULA)) 
  End As _3_RUC, 
 CASE 
@@ -220,6 +220,7 @@ WHERE DV.FECHADEVOLUCION BETWEEN @FECHA1 And @FECHA2
             ' always has a value. AddWithValue sends it as nvarchar, and the query casts it.
             cmd.Parameters.AddWithValue("@PFECHA1", If(Fecha1, ""))
             cmd.Parameters.AddWithValue("@PFECHA2", If(Fecha2, ""))
+            cmd.Parameters.AddWithValue("@PCODEMPRESA", codempresa)
             da = New SqlDataAdapter(cmd)
             ' Fill opens the connection if it is closed and leaves it in the state it found it.
             da.Fill(dt)
