@@ -37,14 +37,15 @@ Public Class Ingresos
         cnn = New SqlClient.SqlConnection
         Dim Codigo As Long
         cnn = ser.Abrir
-        ' The new code is taken on the connection before the transaction starts. The same value is
-        ' also used as the key of the audit record.
-        Codigo = max.MaximoMas1("CODINGRESO", "CAJAINGRESOS", cnn)
-        ' The transaction name must match the name passed to Rollback in the Catch block.
-        myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarIngreso")
-        cmd.Connection = cnn
-        cmd.Transaction = myTrans
+        myTrans = Nothing
         Try
+            ' The new code is taken on the connection before the transaction starts. The same value is
+            ' also used as the key of the audit record.
+            Codigo = max.MaximoMas1("CODINGRESO", "CAJAINGRESOS", cnn)
+            ' The transaction name must match the name passed to Rollback in the Catch block.
+            myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarIngreso")
+            cmd.Connection = cnn
+            cmd.Transaction = myTrans
             sql = "" 'Reseteo a vacio la sentencia sql
             ' TIPOINGRESO is always 1 for rows written here, which is the value DsRecorrerCodigo
             ' filters on.
@@ -73,7 +74,7 @@ Public Class Ingresos
             Try
                 ' If the rollback itself fails, the result is still False. The connection is
                 ' closed in Finally on every path.
-                myTrans.Rollback("InsertarIngreso")
+                If Not myTrans Is Nothing Then myTrans.Rollback("InsertarIngreso")
             Catch exe As Exception
                 If Not myTrans.Connection Is Nothing Then
                     Insertar = False
@@ -190,10 +191,13 @@ Public Class Ingresos
         ' Lists only rows with TIPOINGRESO = 1, as written by Insertar, for one company and
         ' register.
         sql = "SELECT CODINGRESO AS CODINGRESO FROM CAJAINGRESOS WHERE CODEMPRESA = " & codEmpresa & " AND NUMCAJA = " & numcaja & "  AND TIPOINGRESO = 1"
-        da = New SqlClient.SqlDataAdapter(sql, cnn)
-        ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da = New SqlClient.SqlDataAdapter(sql, cnn)
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         DsRecorrerCodigo = ds
     End Function
 
@@ -220,13 +224,13 @@ Public Class Ingresos
               "INNER JOIN TIPOEGRESO TE ON I.CODTIPOEGRESO = TE.CODTIPOEGRESO " & _
               "INNER JOIN TIPOFORMACOBRO F ON F.CODFORCOBRO = I.CODFORCOBRO " & _
               "WHERE I.CODINGRESO = " & CodigoIngreso & " AND I.CODEMPRESA = " & codEmpresa & ""
-        ' Errors are swallowed. If Fill fails, the caller gets the freshly created DataSet, which
-        ' may be empty.
+        ' If Fill fails, the connection is closed and the error is passed on to the caller.
         Try
             da = New SqlClient.SqlDataAdapter(sql, cnn)
             ds = New DataSet
             da.Fill(ds)
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(cnn)
         End Try
@@ -251,13 +255,16 @@ Public Class Ingresos
         Try
             cnn = New SqlClient.SqlConnection
             ' The connection stays open because the returned reader still needs it, and the caller
-            ' has to close the reader. On an exception the function returns Nothing.
+            ' has to close the reader, which also closes the connection. On an exception the
+            ' connection is closed and the error is passed on.
             cnn = ser.Abrir
             cmd.Connection = cnn
             cmd.CommandText = sql
-            Dim salida As SqlClient.SqlDataReader = cmd.ExecuteReader
+            Dim salida As SqlClient.SqlDataReader = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return salida
         Catch ex As Exception
+            ser.Cerrar(cnn)
+            Throw
         Finally
         End Try
     End Function
