@@ -207,15 +207,18 @@ Partial Public Class EntregaMercaderiaManualDE
         End If
 
 
-        If codcomprobante_remision = 0 Then codcomprobante_remision = "NULL"
+        Dim comprobanteRemision As String = codcomprobante_remision
+        Dim condicionNegociacion As String = codcondicionnegociacion
+        Dim responsableRemision As String = codresponsableremision
+        Dim responsableCosto As String = codresponsablecosto
         ' Lower-case "null" still maps to a database NULL because ValorONulo ignores case.
         If codigo_ordentransfer = "0" Then
             codigo_ordentransfer = "null"
         End If
-        If codcomprobante_remision = 0 Then codcomprobante_remision = "NULL"
-        If codcondicionnegociacion = 0 Then codcondicionnegociacion = "NULL"
-        If codresponsableremision = 0 Then codresponsableremision = "NULL"
-        If codresponsablecosto = 0 Then codresponsablecosto = "NULL"
+        If codcomprobante_remision = 0 Then comprobanteRemision = "NULL"
+        If codcondicionnegociacion = 0 Then condicionNegociacion = "NULL"
+        If codresponsableremision = 0 Then responsableRemision = "NULL"
+        If codresponsablecosto = 0 Then responsableCosto = "NULL"
 
 
         If NuevaEntrega = True Then
@@ -275,8 +278,8 @@ Partial Public Class EntregaMercaderiaManualDE
             "values(@CODREMISION, " & codVenta & ", " & vbCrLf & _
             "" & codSucursal & ", @p_fechaentrega, " & codUsuario & ", " & codEmpresa & ", " & vbCrLf & _
             " GETDATE(), @NUMEROCOMPROBANTE, @p_fechatermino, " & Vehiculo & ", " & vbCrLf & _
-            "" & Chofer & ", @p_direccion ," & codcomprobante_remision & ", @p_ordentransfer, @p_nrofactflete, " & vbCrLf & _
-            " @p_kms, @p_precioflete, @p_ivaflete,0,0, @p_nrotimbrado, " & codcliente & ", @p_iniciovalidez, @p_serie, " & tipoemision & ", " & codresponsablecosto & ", " & codresponsableremision & ", " & codcondicionnegociacion & ") " & vbCrLf & _
+            "" & Chofer & ", @p_direccion ," & comprobanteRemision & ", @p_ordentransfer, @p_nrofactflete, " & vbCrLf & _
+            " @p_kms, @p_precioflete, @p_ivaflete,0,0, @p_nrotimbrado, " & codcliente & ", @p_iniciovalidez, @p_serie, " & tipoemision & ", " & responsableCosto & ", " & responsableRemision & ", " & condicionNegociacion & ") " & vbCrLf & _
             " UPDATE DETPC SET ULTIMO =  @NUMORDEN " & vbCrLf & _
             " WHERE IP = @p_ip AND CODEMPRESA = " & codEmpresa & " " & vbCrLf & _
             " AND CODSUCURSAL = " & codSucursal & " AND CODCOMPROBANTE = " & CodComprobante & " " & vbCrLf & _
