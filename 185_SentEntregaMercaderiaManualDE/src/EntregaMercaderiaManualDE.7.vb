@@ -30,6 +30,7 @@ Partial Public Class EntregaMercaderiaManualDE
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
         End Try
     End Function
@@ -102,6 +103,7 @@ Partial Public Class EntregaMercaderiaManualDE
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
         End Try
     End Function
