@@ -194,6 +194,7 @@ Partial Public Class EntregaMercaderiaManualDE
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
         End Try
     End Function
@@ -252,6 +253,7 @@ Partial Public Class EntregaMercaderiaManualDE
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
 
         End Try
@@ -300,6 +302,7 @@ Partial Public Class EntregaMercaderiaManualDE
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
         End Try
     End Function
@@ -333,6 +336,7 @@ Partial Public Class EntregaMercaderiaManualDE
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
         End Try
     End Function
