@@ -251,6 +251,7 @@ Partial Public Class EntregaMercaderiaManualDE
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
 
         End Try
@@ -283,6 +284,7 @@ Partial Public Class EntregaMercaderiaManualDE
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
 
         End Try
