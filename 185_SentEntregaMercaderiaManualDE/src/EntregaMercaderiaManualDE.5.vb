@@ -48,6 +48,7 @@ Partial Public Class EntregaMercaderiaManualDE
             dr = cmd.ExecuteReader
             Return dr
         Catch ex As Exception
+            ser.Cerrar(cnn)
         End Try
 
     End Function
@@ -112,6 +113,7 @@ Partial Public Class EntregaMercaderiaManualDE
             dr = cmd.ExecuteReader
             Return dr
         Catch ex As Exception
+            ser.Cerrar(cnn)
 
         End Try
     End Function
@@ -128,6 +130,7 @@ Partial Public Class EntregaMercaderiaManualDE
             dr = cmd.ExecuteReader
             Return dr
         Catch ex As Exception
+            ser.Cerrar(cnn)
         End Try
 
     End Function
@@ -342,6 +345,7 @@ Partial Public Class EntregaMercaderiaManualDE
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         End Try
     End Function
     Function Entrega_OrdenT(ByVal codigo_de_producto As Long, ByVal codigo_orden As Long) As String
