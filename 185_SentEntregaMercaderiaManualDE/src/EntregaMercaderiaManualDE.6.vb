@@ -401,6 +401,7 @@ Partial Public Class EntregaMercaderiaManualDE
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
 
         End Try
@@ -428,6 +429,7 @@ Partial Public Class EntregaMercaderiaManualDE
             Exit Function
 
         Catch ex As Exception
+            ser.Cerrar(cnn)
 
 
         Finally
