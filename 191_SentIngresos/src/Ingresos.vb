@@ -94,10 +94,11 @@ Public Class Ingresos
         Dim cmd As New SqlClient.SqlCommand
         cnn = New SqlClient.SqlConnection
         cnn = ser.Abrir
-        myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "ModificarIngreso")
-        cmd.Connection = cnn
-        cmd.Transaction = myTrans
+        myTrans = Nothing
         Try
+            myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "ModificarIngreso")
+            cmd.Connection = cnn
+            cmd.Transaction = myTrans
             sql = "" 'Reseteo a vacio la sentencia sql
             ' Only CODINGRESO filters the row. If no row has that code, the UPDATE changes
             ' nothing, and the method still audits, commits and returns True.
@@ -121,7 +122,7 @@ Public Class Ingresos
             Modificar = True
         Catch ex As Exception
             Try
-                myTrans.Rollback("ModificarIngreso")
+                If Not myTrans Is Nothing Then myTrans.Rollback("ModificarIngreso")
             Catch exe As Exception
                 If Not myTrans.Connection Is Nothing Then
                     Modificar = False
@@ -141,11 +142,12 @@ Public Class Ingresos
         Dim cmd As New SqlClient.SqlCommand
         cnn = New SqlClient.SqlConnection
         cnn = ser.Abrir
-        myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "EliminarIngreso")
+        myTrans = Nothing
 
-        cmd.Connection = cnn
-        cmd.Transaction = myTrans
         Try
+            myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "EliminarIngreso")
+            cmd.Connection = cnn
+            cmd.Transaction = myTrans
             sql = "" 'Reseteo a vacio la sentencia sql
             If max.Maximo("CODINGRESO", "CAJAFACTURASCREDITO WHERE CODINGRESO = " & codIngreso & "") > 0 Then
                 'Actualizo La tabla de CajaFacturarCredito
@@ -167,7 +169,7 @@ Public Class Ingresos
             Eliminar = True
         Catch ex As Exception
             Try
-                myTrans.Rollback("EliminarIngreso")
+                If Not myTrans Is Nothing Then myTrans.Rollback("EliminarIngreso")
             Catch exe As Exception
                 If Not myTrans.Connection Is Nothing Then
                     Eliminar = False
