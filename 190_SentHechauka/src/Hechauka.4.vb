@@ -188,7 +188,7 @@ WHEN PR.EXENTO=1 THEN 16
 Else 11  End As _2_TIPO_IDENTIFICACION, 
 --------------------------------------------------------------------------------------------------- 
  Case 
- WHEN LTRIM(RTRIM(PR.RUC)) <> '' THEN SUBSTRING(RTRIM(LTRIM(PR.RUC)),1,LEN(RTRIM(LTRIM(PR.RUC))) - 2) 
+ WHEN LEN(LTRIM(RTRIM(PR.RUC))) >= 2 THEN SUBSTRING(RTRIM(LTRIM(PR.RUC)),1,LEN(RTRIM(LTRIM(PR.RUC))) - 2) 
  WHEN LTRIM(RTRIM(PR.RUC)) = '' AND LTRIM(RTRIM(PR.NUMCEDULA)) <> '' THEN LTRIM(RTRIM(PR.NUMCEDULA))
  End As _3_RUC,
  -------------------------------------------------------------------------------------------------- 
