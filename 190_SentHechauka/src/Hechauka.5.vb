@@ -122,7 +122,6 @@ UNION all
 1 AS _1_TIPO,  
 ------------------------------------------------------------------------------------------------------------  
 CAST(Case  
-WHEN ISNULL(CLI.CODIDENTIFICACION,0) = 0 THEN 11    
 WHEN ISNULL(CLI.CODIDENTIFICACION,0) <> 0 THEN ISNULL(CLI.CODIDENTIFICACION,0) 
 WHEN LTRIM(RTRIM(CLI.RUC)) = '' THEN 12   
 WHEN LTRIM(RTRIM(CLI.RUC)) <> ''THEN 11   
