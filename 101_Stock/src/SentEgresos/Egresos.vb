@@ -89,10 +89,11 @@ Public Class Egresos
 
     Private Function Grabar(ByVal consulta As String, ByVal codEgreso As Long, ByVal tipoEgreso As Long, ByVal numeroCuota As Long, ByVal codCompra As Object, ByVal numCaja As Long, ByVal importe As String, ByVal codMoneda As Long, ByVal cotizacion1 As String, ByVal cotizacion2 As String, ByVal fechaMovimiento As String, ByVal observacion As String, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codForCobro As Long, ByVal numCheque As String, ByVal codApertura As Long, ByVal insertar As Byte, ByVal modificar As Byte, ByVal eliminar As Byte) As Boolean
         Dim cnn As SqlConnection = ser.Abrir()
-        If insertar = 1 Then codEgreso = sentfuncion.MaximoMas1("CODEGRESO", "CAJAEGRESOS", cnn)
-        Dim myTrans As SqlTransaction = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "GrabarEgreso")
-        Dim cmd As New SqlCommand(consulta, cnn, myTrans)
+        Dim myTrans As SqlTransaction = Nothing
         Try
+            If insertar = 1 Then codEgreso = sentfuncion.MaximoMas1("CODEGRESO", "CAJAEGRESOS", cnn)
+            myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "GrabarEgreso")
+            Dim cmd As New SqlCommand(consulta, cnn, myTrans)
             cmd.Parameters.AddWithValue("@CODEGRESO", codEgreso)
             cmd.Parameters.AddWithValue("@TIPOEGRESO", tipoEgreso)
             cmd.Parameters.AddWithValue("@NUMCAJA", numCaja)
