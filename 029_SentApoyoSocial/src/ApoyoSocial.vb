@@ -333,7 +333,7 @@ WHERE AD.CODDONACION = " & codigoDonacion
             ' then stored in DETPC.ULTIMO for this machine's IP. The batch ends by returning
             ' CODIGO and NUMERO, which the reader below picks up.
             sql = "DECLARE @EXISTE INTEGER, @NUMEROCOMPROBANTE INTEGER, @NUMORDEN INTEGER, @CONDICION INTEGER, 
-@CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODAPOYO), 0) + 1 FROM APOYOSOCIAL) SET @CONDICION = 10 SET @NUMORDEN = @pNumApoyo WHILE @CONDICION = 10 
+@CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODAPOYO), 0) + 1 FROM APOYOSOCIAL WITH (UPDLOCK, HOLDLOCK)) SET @CONDICION = 10 SET @NUMORDEN = @pNumApoyo WHILE @CONDICION = 10 
 	BEGIN 
  SELECT @EXISTE=ISNULL(MAX(CODAPOYO),0) FROM APOYOSOCIAL        WHERE NUMAPOYO = @NUMORDEN AND CODCOMPROBANTE = " & codigoComprobante & " AND CODSUCURSAL = " & Codigo_Sucursal &
             "		IF @EXISTE = 0 			BEGIN 				SET @NUMEROCOMPROBANTE = @NUMORDEN 				SET @CONDICION=20 			END 		ELSE 			BEGIN 				SET @NUMORDEN=@NUMORDEN + 1 			END 	END 
@@ -604,7 +604,7 @@ WHERE AD.CODDONACION = " & codigoDonacion
         cmd.Transaction = myTrans
         Try
             sql = ""
-            sql = "DELETE FROM APOYOSOCIAL WHERE CODSUCURSAL = " & CodSucursal & " AND CODPRODUCTO = " & codProducto & " AND CODCLIENTE = " & codcliente
+            sql = "DELETE FROM APOYOSOCIALDETALLE WHERE CODAPOYO IN (SELECT CODAPOYO FROM APOYOSOCIAL WHERE CODSUCURSAL = " & CodSucursal & " AND CODPRODUCTO = " & codProducto & " AND CODCLIENTE = " & codcliente & ") DELETE FROM APOYOSOCIAL WHERE CODSUCURSAL = " & CodSucursal & " AND CODPRODUCTO = " & codProducto & " AND CODCLIENTE = " & codcliente
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
@@ -732,10 +732,15 @@ WHERE AD.CODDONACION = " & codigoDonacion
         cmd.Connection = sqlc
         cmd.Parameters.Clear()
         cmd.Parameters.AddWithValue("@pProducto", If(Codigo_Producto, ""))
-        ' The reader is opened outside the Try, so a failure to run the query reaches the caller.
+        ' A failure to run the query closes the connection and reaches the caller.
         ' A failure while reading is swallowed, and the function then returns False, the default
         ' Boolean value.
-        dr = cmd.ExecuteReader
+        Try
+            dr = cmd.ExecuteReader
+        Catch
+            ser.Cerrar(sqlc)
+            Throw
+        End Try
         Try
             dr.Read()
             If dr.Item("Existe") = "True" Then
@@ -761,11 +766,11 @@ WHERE AD.CODDONACION = " & codigoDonacion
             da = New SqlClient.SqlDataAdapter(sql, sqlc)
             ds = New DataSet
             da.Fill(ds)
-            ser.Cerrar(sqlc)
             Return ds
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
+            ser.Cerrar(sqlc)
         End Try
     End Function
     Public Function Productos_Datos(ByVal codigo_de_producto As Long, ByVal codigo_empresa As Long, ByVal codigo_sucursal As Long, ByVal codigo_tipolista As Long, ByVal codigo_moneda As Long) As DataSet
@@ -773,14 +778,17 @@ WHERE AD.CODDONACION = " & codigoDonacion
         da = New SqlClient.SqlDataAdapter
         sqlc = ser.Abrir
         sql = ""
-        ' This has no Try, so errors reach the caller. PRECIOVENTA is taken from the price whose
+        ' Errors reach the caller. PRECIOVENTA is taken from the price whose
         ' priority has ORDEN = 1 for the given branch, list and currency. The LEFT JOINs yield one
         ' row for each price row of the product.
         sql = "DECLARE @EMPRE NUMERIC(9), @SUCU NUMERIC(9), @TIPOLI NUMERIC(9), @MONEDAVENTA NUMERIC(9) SET @EMPRE = " & codigo_empresa & " SET @SUCU = " & codigo_sucursal & " SET @TIPOLI = " & codigo_tipolista & " SET @MONEDAVENTA = " & codigo_moneda & " SELECT P.ACTUALIZARSTOCK AS ACTUALIZARSTOCK, P.CODPRODUCTO, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, P.CODFAMILIA, P.CODLINEA, P.CODRUBRO, P.CODIVA, P.CODMEDIDA, P.CODMONEDA, P.CODESTADOPRODUCTO, ISNULL(P.CUENTAMERCADERIA,0)AS CODCUENTAMERCADERIA , ISNULL(P.CUENTAVENTA,0) AS CODCUENTAVENTA, ISNULL(P.CUENTACOSTO,0) AS CODCUENTACOSTO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, P.COSTOANTERIOR, ISNULL(P.STOCKMINIMO,0) AS STOCKMINIMO, ISNULL(P.STOCKMAXIMO,0) AS STOCKMAXIMO , P.FECHAINGRESO, ISNULL(RTRIM(P.CODIGOORIGINAL),'') AS CODIGOORIGINAL, ISNULL(P.PORCENCOMI,0) AS PORCENCOMI, ISNULL(P.ULTIMOCOSTO,0) AS ULTIMOCOSTO, P.PRODUCTOACTIVO, ISNULL(P.COSTOPP,0) AS COSTOPP, ISNULL(TL.CODLISTA,0) AS CODLISTA, ISNULL(RTRIM(TL.NUMLISTA),'') AS NUMLISTA, ISNULL(RTRIM(TL.DESLISTA),'') DESLISTA, ISNULL(RTRIM(CAST((SELECT RTRIM(F.NUMFAMILIA) AS NUMFAMILIA FROM FAMILIA F WHERE P.CODFAMILIA = F.CODFAMILIA AND F.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMFAMILIA, ISNULL(RTRIM(CAST((SELECT RTRIM(F.DESFAMILIA) AS DESFAMILIA FROM FAMILIA F WHERE P.CODFAMILIA = F.CODFAMILIA AND F.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESFAMILIA, ISNULL(RTRIM(CAST((SELECT RTRIM(L.NUMLINEA) AS NUMLINEA FROM LINEA L WHERE P.CODLINEA = L.CODLINEA AND L.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMLINEA, ISNULL(RTRIM(CAST((SELECT RTRIM(L.DESLINEA) AS DESLINEA FROM LINEA L WHERE P.CODLINEA = L.CODLINEA AND L.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESLINEA, ISNULL(RTRIM(CAST((SELECT RTRIM(R.NUMRUBRO) AS NUMRUBRO FROM RUBRO R WHERE P.CODRUBRO = R.CODRUBRO AND R.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMRUBRO, ISNULL(RTRIM(CAST((SELECT RTRIM(R.DESRUBRO) AS DESRUBRO FROM RUBRO R WHERE P.CODRUBRO = R.CODRUBRO AND R.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESRUBRO, ISNULL(RTRIM(CAST((SELECT RTRIM(I.NUMIVA) AS NUMIVA FROM IVA I WHERE P.CODIVA = I.CODIVA AND I.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMIVA, ISNULL(RTRIM(CAST((SELECT RTRIM(I.DESIVA) AS DESIVA FROM IVA I WHERE P.CODIVA = I.CODIVA AND I.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESIVA, ISNULL((SELECT ISNULL(I.PORCENTAJEIVA,0) AS PORCENTAJEIVA FROM IVA I WHERE P.CODIVA = I.CODIVA AND I.CODEMPRESA = @EMPRE),0) AS PORCENTAJEIVA, ISNULL((SELECT ISNULL(I.COHEFICIENTE,0) AS COHEFICIENTEIVA FROM IVA I WHERE P.CODIVA = I.CODIVA AND I.CODEMPRESA = @EMPRE),0) AS COHEFICIENTEIVA, ISNULL(RTRIM(CAST((SELECT RTRIM(M.NUMMONEDA) AS NUMMONEDA FROM MONEDA M WHERE P.CODMONEDA = M.CODMONEDA AND M.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMMONEDA, ISNULL(RTRIM(CAST((SELECT RTRIM(M.DESMONEDA) AS DESMONEDA FROM MONEDA M WHERE P.CODMONEDA = M.CODMONEDA AND M.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESMONEDA, ISNULL(RTRIM(CAST((SELECT RTRIM(U.NUMMEDIDA) AS NUMMEDIDA FROM UNIDADMEDIDA U WHERE P.CODMEDIDA = U.CODMEDIDA AND U.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMMEDIDA, ISNULL(RTRIM(CAST((SELECT RTRIM(U.DESMEDIDA) AS DESMEDIDA FROM UNIDADMEDIDA U WHERE P.CODMEDIDA = U.CODMEDIDA AND U.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESMEDIDA, ISNULL(RTRIM(CAST((SELECT RTRIM(E.NUMESTADOPRODUCTO) AS NUMESTADPRODUCTO FROM ESTADOPRODUCTO E WHERE P.CODESTADOPRODUCTO = E.CODESTADOPRODUCTO AND E.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMESTADOPRODUCTO, ISNULL(RTRIM(CAST((SELECT RTRIM(E.DESESTADOPRODUCTO) AS DESESTADPRODUCTO FROM ESTADOPRODUCTO E WHERE P.CODESTADOPRODUCTO = E.CODESTADOPRODUCTO AND E.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESESTADOPRODUCTO, ISNULL(RTRIM(CAST((SELECT RTRIM(D.NUMDESCUENTO) AS NUMDESCUENTO FROM DESCUENTOPRODUCTO D WHERE P.CODDESCUENTO = D.CODDESCUENTO AND D.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMDESCUENTO, ISNULL((SELECT ISNULL(D.PORCENTAJEDESCUENTO,0) AS PORCENTAJEDESCUENTO FROM DESCUENTOPRODUCTO D WHERE P.CODDESCUENTO = D.CODDESCUENTO AND D.CODEMPRESA = @EMPRE),0) AS PORCENTAJEDESCUENTO, ISNULL(RTRIM(CAST((SELECT RTRIM(PLA.NUMPLANCUENTA) AS CUENTA1 FROM PLANCUENTAS PLA WHERE P.CUENTAMERCADERIA = PLA.CODPLANCUENTA AND PLA.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMCTAMER, ISNULL(RTRIM(CAST((SELECT RTRIM(PLA.DESPLANCUENTA) AS DESCUENTA1 FROM PLANCUENTAS PLA WHERE P.CUENTAMERCADERIA = PLA.CODPLANCUENTA AND PLA.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESCTAMER, ISNULL(RTRIM(CAST((SELECT RTRIM(PLA.NUMPLANCUENTA) AS CUENTA2 FROM PLANCUENTAS PLA WHERE P.CUENTAVENTA = PLA.CODPLANCUENTA AND PLA.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMCTAVTA, ISNULL(RTRIM(CAST((SELECT RTRIM(PLA.DESPLANCUENTA) AS DESCUENTA2 FROM PLANCUENTAS PLA WHERE P.CUENTAVENTA = PLA.CODPLANCUENTA AND PLA.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESCTAVTA, ISNULL(RTRIM(CAST((SELECT RTRIM(PLA.NUMPLANCUENTA) AS CUENTA3 FROM PLANCUENTAS PLA WHERE P.CUENTACOSTO = PLA.CODPLANCUENTA AND PLA.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS NUMCTACOSTO, ISNULL(RTRIM(CAST((SELECT RTRIM(PLA.DESPLANCUENTA) AS DESCUENTA3 FROM PLANCUENTAS PLA WHERE P.CUENTACOSTO = PLA.CODPLANCUENTA AND PLA.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESCTACOSTO, ISNULL((SELECT ISNULL(PR.PRECIOVENTA,0) AS PRECIOVENTA FROM PRECIO PR, PRECIOPRIORIDAD PP WHERE P.CODPRODUCTO = PR.CODPRODUCTO AND PR.CODEMPRESA = @EMPRE AND PR.CODSUCURSAL = @SUCU AND PR.CODLISTA = @TIPOLI AND PR.CODMONEDA = @MONEDAVENTA AND PR.CODPRIORIDAD = PP.CODPRIORIDAD AND PP.ORDEN = 1),0) AS PRECIOVENTA FROM PRODUCTOS P LEFT OUTER JOIN PRECIO PR ON PR.CODPRODUCTO = P.CODPRODUCTO LEFT OUTER JOIN TIPOLISTA TL ON PR.CODLISTA = TL.CODLISTA WHERE P.CODPRODUCTO = " & codigo_de_producto & " AND P.CODEMPRESA = " & codigo_empresa & ""
-        da = New SqlClient.SqlDataAdapter(sql, sqlc)
-        ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(sqlc)
+        Try
+            da = New SqlClient.SqlDataAdapter(sql, sqlc)
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(sqlc)
+        End Try
         Return ds
     End Function
 
@@ -937,14 +945,15 @@ WHERE AD.CODDONACION = " & codigoDonacion
                 sql = ""
                 ' This is an upsert keyed on donation and line number (row index + 1).
                 ' MAX(CODDONACION) is 0 only when no such line exists, and then the line is
-                ' inserted with MONTOASIGNADO 0. Otherwise it is updated, and MONTOUTILIZADO is
-                ' kept as stored. Lines numbered above the row count stay in the table.
+                ' inserted with MONTOASIGNADO 0. Otherwise it is updated, and MONTOUTILIZADO and
+                ' MONTOASIGNADO are kept as stored. Lines numbered above the row count stay in the
+                ' table.
                 sql = sql & "DECLARE @EXISTE AS NUMERIC(18) SET @EXISTE = (SELECT ISNULL(MAX(CODDONACION), 0) FROM DONACIONDETALLE WHERE CODDONACION = @pDonacion AND LINEANUMERO = " & a + 1 & ")
  IF @EXISTE = 0 BEGIN 
 INSERT INTO DONACIONDETALLE (CODDONACION, CODSUCURSAL, MONTO, MONTODISPONIBLE, MONTOUTILIZADO,INICIOVALIDEZ, FINVALIDEZ, LINEANUMERO, MONTOASIGNADO, CODPRODUCTO)
  VALUES (@pDonacion, @pSucursal, @pMonto,@pDisp,@pUtil,@pInicio,@pFin," & a + 1 & ", 0,@pProducto)
 " & " END ELSE BEGIN 
-" & "UPDATE DONACIONDETALLE SET MONTO = @pMonto, MONTODISPONIBLE = @pDisp, CODSUCURSAL = @pSucursal, INICIOVALIDEZ = @pInicio, FINVALIDEZ = @pFin " & ", MONTOASIGNADO = @pAsignado , CODPRODUCTO = @pProducto WHERE CODDONACION = @pDonacion AND LINEANUMERO = " & a + 1 & "
+" & "UPDATE DONACIONDETALLE SET MONTO = @pMonto, MONTODISPONIBLE = @pDisp, CODSUCURSAL = @pSucursal, INICIOVALIDEZ = @pInicio, FINVALIDEZ = @pFin " & ", CODPRODUCTO = @pProducto WHERE CODDONACION = @pDonacion AND LINEANUMERO = " & a + 1 & "
 " & " END "
 
                 cmd.CommandText = sql
@@ -1000,7 +1009,12 @@ INSERT INTO DONACIONDETALLE (CODDONACION, CODSUCURSAL, MONTO, MONTODISPONIBLE, M
         cmd.Connection = sqlc
         cmd.Parameters.Clear()
         cmd.Parameters.AddWithValue("@pProducto", If(Codigo_Producto, ""))
-        dr = cmd.ExecuteReader
+        Try
+            dr = cmd.ExecuteReader
+        Catch
+            ser.Cerrar(sqlc)
+            Throw
+        End Try
         Try
             dr.Read()
             If dr.Item("Existe") = "True" Then
@@ -1023,6 +1037,7 @@ INSERT INTO DONACIONDETALLE (CODDONACION, CODSUCURSAL, MONTO, MONTODISPONIBLE, M
         Dim moneda As String
         moneda = codmoneda
         moneda = moneda.Replace(".", "")
+        moneda = moneda.Replace(",", ".")
         disponibleSuc = disponibleSuc.Replace(".", "")
         disponibleSuc = disponibleSuc.Replace(",", ".")
         asignadoSuc = asignadoSuc.Replace(".", "")
@@ -1082,10 +1097,13 @@ INSERT INTO DONACIONDETALLE (CODDONACION, CODSUCURSAL, MONTO, MONTODISPONIBLE, M
         montodispdec = montodispdec.Replace(".", "")
         montodispdec = montodispdec.Replace(",", ".")
         montodisp = montodisp.Replace(".", "")
+        montodisp = montodisp.Replace(",", ".")
         montoutil = montoutil.Replace(".", "")
         montoasig = montoasig.Replace(".", "")
         disponibleSuc = disponibleSuc.Replace(".", "")
+        disponibleSuc = disponibleSuc.Replace(",", ".")
         asignadoSuc = asignadoSuc.Replace(".", "")
+        asignadoSuc = asignadoSuc.Replace(",", ".")
         ser.Abrir(sqlc)
         myTrans = sqlc.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarVale")
         cmd.Connection = sqlc
