@@ -917,7 +917,8 @@ Public Class ProduccionPollo
                 cantidad = cantidad.Replace(".", "")
                 cantidad = cantidad.Replace(",", ".")
                 sql = ""
-                sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + " & cantidad & " WHERE CODSUCURSAL = " & codigoSucursal & " AND CODPRODUCTO = " & detalles.Rows(r).Item("CODPRODUCTO") & _
+                sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + (CASE WHEN (SELECT TIPOAJUSTE FROM AJUSTE WHERE CODAJUSTE = " & detalles.Rows(r).Item("CODAJUSTE") & ") = 1 THEN -1 ELSE 1 END) * " & cantidad & _
+                " WHERE CODSUCURSAL = " & codigoSucursal & " AND CODPRODUCTO = " & detalles.Rows(r).Item("CODPRODUCTO") & _
                 " AND CODSUCLOTE = " & codsucLote & " "
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
@@ -987,28 +988,32 @@ Public Class ProduccionPollo
                 cantidad = cantidad.Replace(".", "")
                 cantidad = cantidad.Replace(",", ".")
                 electronica = funcion.ExecuteScalar("SELECT ISNULL(ELECTRONICO,0) AS ELECTRONICO FROM TIPOCOMPROBANTE WHERE CODCOMPROBANTE = (SELECT CODCOMPROBANTE FROM TRANFERENCIA WHERE CODTRANSFERENCIA = " & detalles.Rows(r).Item("CODTRANSFERENCIA") & ")")
+                sql = ""
+                sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + " & cantidad & " WHERE CODSUCURSAL = " & sucursalOrigen & " AND CODPRODUCTO = " & CODPOLLITO & " AND CODSUCLOTE = " & codsucLote
+                cmd.CommandText = sql
+                cmd.ExecuteNonQuery()
+
+                sql = ""
+                sql = "SELECT SUCURSALDESTINO FROM TRANFERENCIA WHERE CODTRANSFERENCIA = " & detalles.Rows(r).Item("CODTRANSFERENCIA")
+                cmd.CommandText = sql
+                sucursalDestino = cmd.ExecuteScalar()
+
+                sql = ""
+                sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - " & cantidad & " WHERE CODSUCURSAL = " & sucursalDestino & " AND CODPRODUCTO = " & detalles.Rows(r).Item("CODPRODUCTO") & " AND CODSUCLOTE IS NULL "
+                cmd.CommandText = sql
+                cmd.ExecuteNonQuery()
+                codTransferencia = detalles.Rows(r).Item("CODTRANSFERENCIA")
                 If electronica <> 1 Then
                     sql = ""
-                    sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + " & cantidad & " WHERE CODSUCURSAL = " & sucursalOrigen & " AND CODPRODUCTO = " & CODPOLLITO & " AND CODSUCLOTE = " & codsucLote
+                    sql = "DELETE FROM TRANSFERENCIASDETALLE WHERE CODTRANSFERENCIA = " & codTransferencia & " "
                     cmd.CommandText = sql
                     cmd.ExecuteNonQuery()
 
-
                     sql = ""
-                    sql = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD - " & cantidad & " WHERE CODSUCURSAL = " & sucursalDestino & " AND CODPRODUCTO = " & detalles.Rows(r).Item("CODPRODUCTO") & " AND CODSUCLOTE IS NULL "
+                    sql = "DELETE FROM TRANFERENCIA WHERE CODTRANSFERENCIA = " & codTransferencia & " "
                     cmd.CommandText = sql
                     cmd.ExecuteNonQuery()
                 End If
-                codTransferencia = detalles.Rows(r).Item("CODTRANSFERENCIA")
-                sql = ""
-                sql = "DELETE FROM TRANSFERENCIASDETALLE WHERE CODTRANSFERENCIA = " & codTransferencia & " "
-                cmd.CommandText = sql
-                cmd.ExecuteNonQuery()
-
-                sql = ""
-                sql = "DELETE FROM TRANFERENCIA WHERE CODTRANSFERENCIA = " & codTransferencia & " "
-                cmd.CommandText = sql
-                cmd.ExecuteNonQuery()
             Next r
             Return True
         Catch ex As Exception
