@@ -256,12 +256,20 @@ Public Class ProduccionPollo
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDetalle)
             If dtDetalle.Rows.Count > 0 Then
-                Dim codSucursalDestino As Long = funcion.Validar_Tabla("SUCURSALDESTINO", "TRANFERENCIA", "CODTRANSFERENCIA", dtDetalle.Rows(0).Item("CODTRANSFERENCIA"), codEmpresa)
-                If Not EliminarTransferencias(codProduccion, codSucursal, codSucursalDestino, dtDetalle, CODPOLLITO) Then
-                    myTrans.Rollback("EliminarProduccion")
-                    Call ser.Cerrar(sqlc)
-                    Return False
-                End If
+                Dim destinos As New System.Collections.Generic.List(Of Long)
+                For Each fila As DataRow In dtDetalle.Rows
+                    Dim codSucursalDestino As Long = funcion.Validar_Tabla("SUCURSALDESTINO", "TRANFERENCIA", "CODTRANSFERENCIA", fila.Item("CODTRANSFERENCIA"), codEmpresa)
+                    destinos.Add(codSucursalDestino)
+                Next
+                For i As Integer = 0 To dtDetalle.Rows.Count - 1
+                    Dim dtFila As DataTable = dtDetalle.Clone()
+                    dtFila.ImportRow(dtDetalle.Rows(i))
+                    If Not EliminarTransferencias(codProduccion, codSucursal, destinos(i), dtFila, CODPOLLITO) Then
+                        myTrans.Rollback("EliminarProduccion")
+                        Call ser.Cerrar(sqlc)
+                        Return False
+                    End If
+                Next
             End If
 
             'veo si hubo envio de balanceados a otras sucursales
@@ -654,6 +662,7 @@ Public Class ProduccionPollo
 
             Return True
         Catch ex As Exception
+            MsgBox(ex.ToString)
             Return False
         Finally
 
@@ -700,6 +709,7 @@ Public Class ProduccionPollo
 
             Return True
         Catch ex As Exception
+            MsgBox(ex.ToString)
             Return False
         Finally
         End Try
@@ -723,6 +733,7 @@ Public Class ProduccionPollo
 
             Return True
         Catch ex As Exception
+            MsgBox(ex.ToString)
             Return False
         Finally
         End Try
