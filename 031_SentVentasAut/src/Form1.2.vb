@@ -47,6 +47,8 @@ Partial Public Class Form1
 
         If codVentaExistente > 0 Then
             insertar = 0
+            tranVenta.Rollback("Comprobanteventas")
+            ser.Cerrar(cnn)
             Exit Function
 
         End If
@@ -78,7 +80,7 @@ Partial Public Class Form1
                  "@NROTIMBRADO char(3), " & vbCrLf & _
                  "@TIMBRADO char(20) " & vbCrLf & _
                  "set @NUMSUCURSAL = @pNumSucursal" & vbCrLf & _
-                 "set @CODVENTA = (select isnull(max(CODVENTA),0)+1 from VENTAS) set @CONDICION = 10 " & vbCrLf & _
+                 "set @CODVENTA = (select isnull(max(CODVENTA),0)+1 from VENTAS with (updlock, holdlock)) set @CONDICION = 10 " & vbCrLf & _
                  "set @NROTIMBRADO = @pNroTimbrado " & vbCrLf & _
                  "set @NUMORDEN = (select isnull((select D.ULTIMO + 1 as ULTIMO from DETPC D " & vbCrLf & _
                  "where D.CODEMPRESA = " & codEmpresa & " " & vbCrLf & _
