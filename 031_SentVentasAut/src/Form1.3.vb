@@ -63,7 +63,7 @@ Partial Public Class Form1
                 "@NUMSUCURSAL char(3), " & vbCrLf & _
                 "@NROTIMBRADO char(3) " & vbCrLf & _
                 "set @NUMSUCURSAL = @pNUMSUCURSAL" & vbCrLf & _
-                "set @CODVENTA = (select isnull(max(CODVENTA),0)+1 from VENTAS) set @CONDICION = 10 " & vbCrLf & _
+                "set @CODVENTA = (select isnull(max(CODVENTA),0)+1 from VENTAS with (updlock, holdlock)) set @CONDICION = 10 " & vbCrLf & _
                 "set @NROTIMBRADO = @pNROTIMBRADO " & vbCrLf & _
                 "set @NUMORDEN = (select isnull((select D.ULTIMO + 1 as ULTIMO from DETPC D " & vbCrLf & _
                 "where D.CODEMPRESA = " & codEmpresa & " " & vbCrLf & _
@@ -343,6 +343,9 @@ Partial Public Class Form1
             Finally
                 ser.Cerrar(cnn)
             End Try
+        Else
+            tran.Rollback("Comprobanteventas")
+            ser.Cerrar(cnn)
         End If
     End Function
 End Class
