@@ -151,6 +151,8 @@ Partial Public Class Form1
                 End If
             End Try
             Return False
+        Finally
+            ser.Cerrar(cnn)
         End Try
         Return True
     End Function
@@ -188,6 +190,8 @@ Partial Public Class Form1
                 End If
             End Try
             Return False
+        Finally
+            ser.Cerrar(cnn)
         End Try
         Return True
     End Function
