@@ -100,7 +100,7 @@ Partial Public Class Form1
     End Function
     Public Function DevuelveMoneda(ByVal codVenta As Long) As Long
         Dim moneda As Long
-        Dim drVentas As SqlClient.SqlDataReader
+        Dim drVentas As SqlClient.SqlDataReader = Nothing
         Dim cmdVentas As New SqlClient.SqlCommand
 
         ser = New BD.ABD
@@ -122,7 +122,7 @@ Partial Public Class Form1
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            drVentas.Close()
+            If drVentas IsNot Nothing Then drVentas.Close()
             ser.Cerrar(cnn)
         End Try
         Return moneda
@@ -145,6 +145,8 @@ Partial Public Class Form1
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
+            Throw
         Finally
         End Try
     End Function
@@ -173,10 +175,9 @@ Partial Public Class Form1
                 Return 0
             Finally
                 dr.Close()
-                ser.Cerrar(cnn)
             End Try
         Finally
-
+            ser.Cerrar(cnn)
         End Try
     End Function
     Private Shared Function Identificador(ByVal nombre As String) As String
@@ -198,10 +199,11 @@ Partial Public Class Form1
             da = New SqlDataAdapter(sql, cnn)
             ds = New DataSet
             da.Fill(ds)
-            ser.Cerrar(cnn)
             Return ds
         Catch ex As Exception
+            Throw
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
     Private Sub MakeTabletrans()
