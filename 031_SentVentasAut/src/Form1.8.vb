@@ -296,7 +296,7 @@ WHERE PRE.CODCLIENTE = @CODCLIENTE AND PDN.ESTADO = 'P'
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDetalle)
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -357,7 +357,7 @@ OR DOM = (SELECT DATEPART(DW,FECHAACTUAL) AS DIA) ) and (TEM.TipoVenta = " & tip
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-
+            ser.Cerrar(cnn)
         End Try
         ' When no promotion is in force, or on any error, the result is "0".
         Return 0
