@@ -66,8 +66,10 @@ Partial Public Class Form1
             End While
             Return codigo
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
-
+            If dr IsNot Nothing Then dr.Close()
+            ser.Cerrar(cnn)
         End Try
 
     End Function
@@ -89,7 +91,7 @@ Partial Public Class Form1
            "INNER JOIN REMISIONDETALLE RED ON RE.CODREMISION=RED.CODREMISION" & vbCrLf & _
            "INNER JOIN PRODUCTOS P ON RED.CODPRODUCTO=P.CODPRODUCTO" & vbCrLf & _
            "INNER JOIN PRESUPUESTOVENTAS V ON V.CODPRESUPUESTO=RE.CODPRESUPUESTO" & vbCrLf & _
-           "INNER JOIN PRESUPUESTOVENTASDETALLE VD ON  V.CODPRESUPUESTO=VD.CODPRESUPUESTO" & vbCrLf & _
+           "LEFT JOIN PRESUPUESTOVENTASDETALLE VD ON  V.CODPRESUPUESTO=VD.CODPRESUPUESTO AND VD.CODPRODUCTO=RED.CODPRODUCTO" & vbCrLf & _
            "WHERE  RE.CODREMISION =@codigo AND  RE.CODSUCURSAL = @codsucursal AND cast(fechaentrega as date) = @fecha " & _
            "GROUP BY RE.CODPRESUPUESTO,RED.CODPRODUCTO,P.CODIGOBARRA  ORDER BY LINEANUMERO"
         Try
