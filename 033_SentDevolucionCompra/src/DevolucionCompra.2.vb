@@ -60,7 +60,7 @@ Public Class DevolucionCompra
             ' this IP, company, branch and voucher type. It then selects the new code. The CAST
             ' means NUMDEVOLUCION must be numeric text, or the whole transaction is rolled back.
             sql = "DECLARE @CODIGO AS NUMERIC(18) " & _
-                    "SET @CODIGO = (SELECT ISNULL(MAX(CODDEVOLUCION), 0) + 1 FROM DEVOLUCIONCOMPRA) " & _
+                    "SET @CODIGO = (SELECT ISNULL(MAX(CODDEVOLUCION), 0) + 1 FROM DEVOLUCIONCOMPRA WITH (UPDLOCK, HOLDLOCK)) " & _
                     "INSERT INTO DEVOLUCIONCOMPRA" & _
                 "(CODDEVOLUCION, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODPROVEEDOR, " & _
                 "CODCOMPROBANTE, NUMDEVOLUCION, FECHADEVOLUCION, CODCOMPRA, COTIZACION1, COTIZACION2, " & _
@@ -452,6 +452,8 @@ Public Class DevolucionCompra
             MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             cmd.Parameters.Clear()
+            If dr IsNot Nothing Then dr.Close()
+            ser.Cerrar(sqlc)
         End Try
         Return 0
     End Function
