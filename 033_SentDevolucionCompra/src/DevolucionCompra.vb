@@ -66,7 +66,7 @@ Public Class DevolucionCompra
             sql = "DECLARE @CODIGO AS NUMERIC(18) " & _
                   "SET @CODIGO = " & _
                   "(SELECT ISNULL(MAX(CODDEVOLUCION), 0) + 1 " & _
-                  "FROM DEVOLUCIONCOMPRA) " & _
+                  "FROM DEVOLUCIONCOMPRA WITH (UPDLOCK, HOLDLOCK)) " & _
                   "INSERT INTO DEVOLUCIONCOMPRA(CODDEVOLUCION, " & _
                           "CODMONEDA, CODUSUARIO, CODEMPRESA, " & _
                           "CODSUCURSAL, CODPROVEEDOR, CODCOMPROBANTE, " & _
