@@ -60,8 +60,9 @@ Public Class PrecioPrioridad
                 ' Entries from orden up to ordenant - 1 move down one place to free slot orden.
                 ' For example, orden=2 and ordenant=5 turn 2,3,4 into 3,4,5. When ordenant <=
                 ' orden nothing is shifted.
-                sql = "UPDATE PRECIOPrioridad SET ORDEN = ORDEN+1 WHERE ORDEN >= " & orden & " and ORDEN < " & ordenant & " "
+                sql = "UPDATE PRECIOPrioridad SET ORDEN = ORDEN+1 WHERE ORDEN >= " & orden & " and ORDEN < " & ordenant & " AND CODEMPRESA = @codEmpresaOrden "
                 cmd.CommandText = sql
+                cmd.Parameters.AddWithValue("@codEmpresaOrden", If(codEmpresa, ""))
                 rows = cmd.ExecuteNonQuery()
             End If
             sql = ""
