@@ -213,7 +213,7 @@ Public Class InventarioNorvodor
             eliminar = True
         Catch ex As Exception
             Try
-                myTrans.Rollback("EliminarInventario")
+                myTrans.Rollback("EliminarAperturaInventario")
             Catch ex2 As SqlException
                 If myTrans.Connection IsNot Nothing Then
                     eliminar = False
@@ -368,9 +368,10 @@ Public Class InventarioNorvodor
         Dim ld As String
         Dim lh As String
         Try
-            funcion.ExecuteScalar("DECLARE @CODINVENTARIO1 AS INT
+            cmd.CommandText = "DECLARE @CODINVENTARIO1 AS INT
 SET @CODINVENTARIO1 = " & codInventario & "
-DELETE FROM APERTURACIERREINVENTARIODET WHERE CODINVENTARIOAPERTURA = @CODINVENTARIO1")
+DELETE FROM APERTURACIERREINVENTARIODET WHERE CODINVENTARIOAPERTURA = @CODINVENTARIO1"
+            cmd.ExecuteNonQuery()
             sql = "DECLARE @CODINVENTARIO AS INT,@CODPRODUCTODESDE AS INT,@CODPRODUCTOHASTA AS INT,@CODRUBRODESDE AS INT,
 @CODRUBROHASTA AS INT,@CODFAMILIADESDE AS INT,@CODFAMILIAHASTA AS INT,@CODLINEADESDE AS INT,
 @CODLINEAHASTA AS INT, @BLOQUEADO AS BIT
@@ -490,6 +491,7 @@ WHERE FECHAINICIO <= ' " & fecha & " ' AND FECHAFIN IS NULL")
 
             'Si no existen Inventarios abiertos entonces solo retornamos 
             If conteo = 0 Then
+                myTrans.Rollback()
                 Return 0
             End If
 
@@ -599,13 +601,13 @@ SELECT @NUMEROCOMPROBANTE"
                 For j As Integer = 0 To dtdet.Rows.Count - 1
 
                     codigoproducto = dtdet.Rows(j)("CODPRODUCTO")
-                    Dim stock As String = funcion.ExecuteScalar("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODSUCURSAL = " & codigoSucursal & " AND CODPRODUCTO = " & codigoproducto)
+                    Dim stock As String = EscalarEnTransaccion("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODSUCURSAL = " & codigoSucursal & " AND CODPRODUCTO = " & codigoproducto)
                     cantstock = If(stock = "", 0, stock)
                     cantidadcierre = dtdet.Rows(j)("CANTIDAD")
 
                     'Primero verificamos si existe el producto en la tabla PRODUCTOSUCURSAL, si es asi actualizamos la cantidad
                     'Si no existe, entonces tambien hay que crearlo en la tabla PRODUCTOSUCURSAL con la cantidad de inventario
-                    Dim existe As Boolean = funcion.ExecuteScalar("SELECT CASE WHEN (SELECT COUNT(*) FROM PRODUCTOSUCURSAL 
+                    Dim existe As Boolean = EscalarEnTransaccion("SELECT CASE WHEN (SELECT COUNT(*) FROM PRODUCTOSUCURSAL 
 WHERE CODPRODUCTO = " & codigoproducto & " AND CODSUCURSAL = " & codigoSucursal & ") > 0 THEN 1 ELSE 0 END")
 
                     'Obtenemos el costo del producto
@@ -626,7 +628,7 @@ WHERE CODPRODUCTO = " & codigoproducto & " AND CODSUCURSAL = " & codigoSucursal 
 
                         Dim sql As String = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = " & cantidadcierre &
 ",COSTOPPALCIERRE = " & costo.Replace(",", ".") & " WHERE CODPRODUCTO = " & codigoproducto & " AND CODSUCURSAL = " & codigoSucursal
-                        funcion.ExecuteNonQuery(sql)
+                        EjecutarEnTransaccion(sql)
                     Else
                         'Creamos el producto en el stock, actualizamos la cantidad y el stock inicial
                         'con la cantidad se actualizo consultando los productos que se encuentran en 
@@ -649,18 +651,18 @@ INSERT INTO PRODUCTOSUCURSAL (CODPRODUCTO,CODSUCURSAL,CANTIDAD,STOCKINICIAL,
 ULTIMOINVENTARIO,UBICACION,FECGRA,COSTOPPALCIERRE,CANTIDADLIMITE) 
 VALUES (@CODPRODUCTO,@CODSUCURSAL,@CANTIDAD,@STOCKINICIAL,
 @ULTIMOINVENTARIO,@UBICACION,@FECGRA,@COSTOPPALCIERRE,@CANTIDADLIMITE)"
-                        funcion.ExecuteNonQuery(sql)
+                        EjecutarEnTransaccion(sql)
                     End If
 
                     'Informamos el Cierre de inventario en un nuevo movimiento en INVENTARIODIFERENCIA
-                    Dim coddif As Integer = funcion.ExecuteScalar("SELECT MAX(CODDIFERENCIA) + 1 FROM INVENTARIODIFERENCIA")
+                    Dim coddif As Integer = EscalarEnTransaccion("SELECT MAX(CODDIFERENCIA) + 1 FROM INVENTARIODIFERENCIA")
                     Dim sqlins As String =
 "INSERT INTO INVENTARIODIFERENCIA(CODDIFERENCIA, CODSUCURSAL, CODPRODUCTO, FECHACIERRE, 
 CANTIDADENCONTRADA, STOCKACTUAL, COSTOPPALCIERRE, TIPOINVENTARIO, CODUSUARIO, CODEMPRESA, FECGRA, COSTOULTIMO, ESTADO) 
 VALUES(" & coddif & ", " & codigoSucursal & ", " & codigoproducto & ", CAST(CONVERT(DATE, GETDATE()) AS DATETIME) , 
 " & cantidadcierre & ", " & cantstock & ", " & costo.Replace(",", ".") & ", " & codigoajuste2 & ", " & codigoUsuario & ", " & codigoEmpresa & ", GETDATE(), " & costoultimo.Replace(",", ".") & ",1) "
 
-                    funcion.ExecuteNonQuery(sqlins)
+                    EjecutarEnTransaccion(sqlins)
                     ' Aqui actualizamos estadoinventariocab en 1 de tal manera que estos inventarios ya no me salgan, porque ya se cerraron
 
                     Try
@@ -683,7 +685,7 @@ VALUES(" & coddif & ", " & codigoSucursal & ", " & codigoproducto & ", CAST(CONV
                         'ya no me salgan, porque ya se cerraron
                         For k As Integer = 0 To dtinv.Rows.Count - 1
                             Dim sqlupdateInv As String = "UPDATE INVENTARIO SET ESTADO = 1 WHERE CODINVENTARIO = " & dtinv.Rows(k)("CODINVENTARIO")
-                            funcion.ExecuteNonQuery(sqlupdateInv)
+                            EjecutarEnTransaccion(sqlupdateInv)
                         Next
                     Catch ex As Exception
                         'No hacemos nada porque esto solo sirve para hacer el update
@@ -709,24 +711,24 @@ VALUES(" & coddif & ", " & codigoSucursal & ", " & codigoproducto & ", CAST(CONV
 
                 'Ahora Hacemos el Ajuste si se encontraron diferencias
                 If listadetalle.Count > 0 Then
-                    codigoAjuste_POSITIVO = funcion.ExecuteScalar("SELECT MAX(CODAJUSTE) + 1 FROM AJUSTE")
-                    numAjuste = funcion.ExecuteScalar(sqlnumAjuste)
+                    codigoAjuste_POSITIVO = EscalarEnTransaccion("SELECT MAX(CODAJUSTE) + 1 FROM AJUSTE")
+                    numAjuste = EscalarEnTransaccion(sqlnumAjuste)
                     sqlAjuste = "INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, " &
                                 "TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) " &
-                            " VALUES (" & codigoAjuste_POSITIVO & "," & moneda & ", " & codigoUsuario & ", 1, " &
+                            " VALUES (" & codigoAjuste_POSITIVO & "," & moneda & ", " & codigoUsuario & ", " & codigoEmpresa & ", " &
                         codigoSucursal & ", " & codAI_positivo & ",  '" & numAjuste & "', '" & fecha & "', 2, 1, " &
                         cotizacion1 & ", " & cotizacion2 & ", 0, GETDATE())"
-                    funcion.ExecuteNonQuery(sqlAjuste)
+                    EjecutarEnTransaccion(sqlAjuste)
                 End If
                 If listadetalle2.Count > 0 Then
-                    codigoAjuste_NEGATIVO = funcion.ExecuteScalar("SELECT MAX(CODAJUSTE) + 1 FROM AJUSTE")
-                    numAjuste2 = funcion.ExecuteScalar(sqlnumAjuste)
+                    codigoAjuste_NEGATIVO = EscalarEnTransaccion("SELECT MAX(CODAJUSTE) + 1 FROM AJUSTE")
+                    numAjuste2 = EscalarEnTransaccion(sqlnumAjuste)
                     sqlAjuste = "INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, " &
                                 "TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) " &
-                            " VALUES (" & codigoAjuste_NEGATIVO & "," & moneda & ", " & codigoUsuario & ", 1, " &
+                            " VALUES (" & codigoAjuste_NEGATIVO & "," & moneda & ", " & codigoUsuario & ", " & codigoEmpresa & ", " &
                         codigoSucursal & ", " & codAI_negativo & ",  '" & numAjuste2 & "', '" & fecha & "', 2, 0, " &
                         cotizacion1 & ", " & cotizacion2 & ", 0, GETDATE())"
-                    funcion.ExecuteNonQuery(sqlAjuste)
+                    EjecutarEnTransaccion(sqlAjuste)
                 End If
 
                 Dim CabeceraAjustePos As New Ajuste(codigoSucursal, cotizacion1, cotizacion2, numAjuste, 0, listadetalle)
@@ -740,7 +742,7 @@ COSTOPROMEDIO,COSTOULTIMO,COTIZACION1,COTIZACION2,LINEANUMERO)
 VALUES (" & codigoAjuste_POSITIVO & "," & d.codproducto & "," & d.cantidadajuste & ",
 " & d.costopromedio.ToString.Replace(",", ".") & "," & d.costoultimo.ToString.Replace(",", ".") & ",null,null," & item & ")"
 
-                    funcion.ExecuteNonQuery(sqlDetalle)
+                    EjecutarEnTransaccion(sqlDetalle)
                 Next
 
                 Dim item2 As Integer = 0
@@ -751,11 +753,11 @@ COSTOPROMEDIO,COSTOULTIMO,COTIZACION1,COTIZACION2,LINEANUMERO)
 VALUES (" & codigoAjuste_NEGATIVO & "," & d2.codproducto & "," & d2.cantidadajuste & ",
 " & d2.costopromedio.ToString.Replace(",", ".") & "," & d2.costoultimo.ToString.Replace(",", ".") & ",null,null," & item2 & ")"
 
-                    funcion.ExecuteNonQuery(sqlDetalle)
+                    EjecutarEnTransaccion(sqlDetalle)
                 Next
 
                 Dim sqlUpdate As String = "UPDATE APERTURACIERREINVENTARIOCAB SET FECHAFIN = GETDATE() WHERE CODINVENTARIOAPERTURA = " & dtApertura.Rows(i)("CODINVENTARIOAPERTURA")
-                funcion.ExecuteNonQuery(sqlUpdate)
+                EjecutarEnTransaccion(sqlUpdate)
 
                 'Reseteamos las listas
                 listadetalle2.Clear()
@@ -769,6 +771,17 @@ VALUES (" & codigoAjuste_NEGATIVO & "," & d2.codproducto & "," & d2.cantidadajus
                                                     "Descripcion del error: " & ex.Message, "Error al Cerrar Aperturas", MessageBoxButtons.OK, MessageBoxIcon.Error)
             myTrans.Rollback()
             Return 0
+        Finally
+            ser.Cerrar(sqlc)
         End Try
     End Function
+    Private Function EscalarEnTransaccion(ByVal consulta As String) As Object
+        cmd.CommandText = consulta
+        Dim valor As Object = cmd.ExecuteScalar()
+        Return If(IsDBNull(valor), Nothing, valor)
+    End Function
+    Private Sub EjecutarEnTransaccion(ByVal consulta As String)
+        cmd.CommandText = consulta
+        cmd.ExecuteNonQuery()
+    End Sub
 End Class
