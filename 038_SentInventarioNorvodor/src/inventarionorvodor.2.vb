@@ -217,7 +217,7 @@ WHERE D.CODINVENTARIOAPERTURA = " & codigoInventario
             Return True
         Catch ex As Exception
             Try
-                myTrans.Rollback("EliminarInventario")
+                myTrans.Rollback("EliminarAperturaInventario")
             Catch ex2 As SqlException
                 If myTrans.Connection IsNot Nothing Then
                     Return False
@@ -408,6 +408,7 @@ DELETE FROM APERTURACIERREINVENTARIODET WHERE CODINVENTARIOAPERTURA = @CODINVENT
                 If hasta_linea = "0" Then
                     hasta_linea = "null"
                 End If
+                bloqueado = If(CBool(detalles.Rows(barrido)("BLOQUEADO")), 1, 0)
                 sql = sql & "SET @CODINVENTARIO = " & codInventario & "
 SET @CODPRODUCTODESDE = " & desde_prod & "
 SET @CODPRODUCTOHASTA = " & hasta_prod & "
@@ -650,6 +651,7 @@ VALUES(" & codDiferencia & ", " & codigoSucursal & ", " & codProd & ", CAST(CONV
                         Next
 
                     Catch ex As Exception
+                        Throw
                     End Try
 
                     If stockInicial <> stockActual Then
@@ -754,7 +756,7 @@ SELECT @NUMEROCOMPROBANTE"
                 Dim ajusteNegativo As Ajuste
 
                 ajustePositivo = New Ajuste(codigoSucursal, CDbl(cotizacion1), CDbl(cotizacion2), numcomprobanteAjustePosit, 0, detallesAjustePosit)
-                ajusteNegativo = New Ajuste(codigoSucursal, CDbl(cotizacion1), CDbl(cotizacion2), numcomprobanteAjustePosit, 0, detallesAjusteNeg)
+                ajusteNegativo = New Ajuste(codigoSucursal, CDbl(cotizacion1), CDbl(cotizacion2), numcomprobanteAjusteNeg, 0, detallesAjusteNeg)
 
                 Dim linea As Integer
                 linea = 0
