@@ -46,7 +46,7 @@ Public Class SentCobradorIxmelix
             ' The new internal code is the highest existing code plus one, worked out in the same
             ' statement as the insert: highest 41 gives 42, and an empty table gives 1.
             sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = " & _
-                  "(SELECT ISNULL(MAX(CODCOBRADOR), 0) + 1 FROM CobradorIxmelix) INSERT INTO " & _
+                  "(SELECT ISNULL(MAX(CODCOBRADOR), 0) + 1 FROM CobradorIxmelix WITH (UPDLOCK, HOLDLOCK)) INSERT INTO " & _
                   "CobradorIxmelix(CODCOBRADOR, NUMCOBRADOR, DESCOBRADOR, USUARIO,PORCENCOMI,NROPLANILLA,NROCUENTA,ESTADOCOBRADOR, CODUSUARIO, CODEMPRESA, FECGRA, ZONA) " & _
                   "VALUES(@CODIGO, @NUMCOBRADOR, @DESCOBRADOR, @USUARIO, @PORCENCOMI, @NROPLANILLA, @NROCUENTA, " & inactivo & ", " & codUsuario & ", " & codEmpresa & ", GETDATE(), " & zona & ")"
 
