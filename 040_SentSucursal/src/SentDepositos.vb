@@ -62,7 +62,7 @@ Public Class SentDepositos
             ' same statement inside the transaction. For example, a highest code of 41 gives 42,
             ' and an empty table gives 1. New rows always start with ESTADO 0 and TIPO 1, and
             ' every query here reads only TIPO 1 rows.
-            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODSUCURSAL), 0) + 1 FROM SUCURSAL) INSERT INTO SUCURSAL(CODSUCURSAL, NUMSUCURSAL, DESSUCURSAL, CODZONA, DIRECCION, TELEFONO, CODUSUARIO, CODEMPRESA, FECGRA, CODSUCURSALPERTENECE, ESTADO, TIPO, CODCENTRO, CONTROLBASCULA) VALUES(@CODIGO, @NUMSUCURSAL, @DESSUCURSAL, @CODZONA, @DIRECCION, @TELEFONO, " & codUsuario & ", " & codEmpresa & ", GETDATE(), @CODSUCURSALPERTENECE, 0 , 1, @CODCENTRO, " & ctrl_bascula & " )"
+            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODSUCURSAL), 0) + 1 FROM SUCURSAL WITH (UPDLOCK, HOLDLOCK)) INSERT INTO SUCURSAL(CODSUCURSAL, NUMSUCURSAL, DESSUCURSAL, CODZONA, DIRECCION, TELEFONO, CODUSUARIO, CODEMPRESA, FECGRA, CODSUCURSALPERTENECE, ESTADO, TIPO, CODCENTRO, CONTROLBASCULA) VALUES(@CODIGO, @NUMSUCURSAL, @DESSUCURSAL, @CODZONA, @DIRECCION, @TELEFONO, " & codUsuario & ", " & codEmpresa & ", GETDATE(), @CODSUCURSALPERTENECE, 0 , 1, @CODCENTRO, " & ctrl_bascula & " )"
             cmd.CommandText = sql
             cmd.Parameters.Clear()
             cmd.Parameters.AddWithValue("@NUMSUCURSAL", Texto(codigo))
@@ -107,7 +107,7 @@ Public Class SentDepositos
         If codSucursalPertenece = "0" Then
             codSucursalPertenece = "NULL"
         End If
-        If codCentro Is Nothing Then
+        If codCentro Is Nothing OrElse codCentro = "0" Then
             codCentro = "NULL"
         End If
         Try
@@ -210,6 +210,7 @@ Public Class SentDepositos
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCodigo)
         Catch ex As Exception
+            MsgBox(ex.ToString)
 
         Finally
             ser.Cerrar(sqlc)
@@ -284,6 +285,8 @@ Public Class SentDepositos
             da.Fill(dtZona)
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            ser.Cerrar(sqlc)
         End Try
         Return dtZona
     End Function
@@ -301,6 +304,7 @@ Public Class SentDepositos
             da = New SqlDataAdapter(cmd)
             da.Fill(dt)
         Catch ex As Exception
+            MsgBox(ex.ToString)
 
         Finally
             ser.Cerrar(sqlc)
@@ -315,7 +319,7 @@ Public Class SentDepositos
     ''' </summary>
     Public Function Exportartxt(ByVal direccion As String, ByVal codEmpresa As Long, ByVal dt As DataTable) As Boolean
         Try
-            Dim rtb As New RichTextBox
+            Using rtb As New RichTextBox
             rtb.Text = ""
             With dt
                 For i As Integer = 0 To .Rows.Count - 1
@@ -338,6 +342,7 @@ Public Class SentDepositos
             Dim Arch0 = direccion & nombre & ".txt"
             rtb.SaveFile(Arch0, RichTextBoxStreamType.PlainText)
             Return True
+            End Using
         Catch ex As Exception
             Return False
         Finally
