@@ -44,7 +44,7 @@ Public Class SentLote
             ' The new CODSUCURSAL is one more than the highest in the whole table, across all
             ' companies. An empty table gives 1, and a max of 14 gives 15. New rows always get
             ' ESTADO 0 and TIPO 2.
-            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODSUCURSAL), 0) + 1 FROM SUCURSAL) INSERT INTO SUCURSAL(CODSUCURSAL, NUMSUCURSAL, DESSUCURSAL, CODZONA, DIRECCION, TELEFONO, CODUSUARIO, CODEMPRESA, FECGRA, CODSUCURSALPERTENECE, ESTADO, TIPO) VALUES(@CODIGO, @NUMSUCURSAL, @DESSUCURSAL, @CODZONA" & _
+            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODSUCURSAL), 0) + 1 FROM SUCURSAL WITH (UPDLOCK, HOLDLOCK)) INSERT INTO SUCURSAL(CODSUCURSAL, NUMSUCURSAL, DESSUCURSAL, CODZONA, DIRECCION, TELEFONO, CODUSUARIO, CODEMPRESA, FECGRA, CODSUCURSALPERTENECE, ESTADO, TIPO) VALUES(@CODIGO, @NUMSUCURSAL, @DESSUCURSAL, @CODZONA" & _
                   ", @DIRECCION, @TELEFONO, " & codUsuario & ", " & codEmpresa & _
                   ", GETDATE(), @CODSUCURSALPERTENECE, 0 , 2 )"
             cmd.Parameters.Clear()
@@ -288,6 +288,7 @@ Public Class SentLote
             da = New SqlDataAdapter(cmd)
             da.Fill(dt)
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
