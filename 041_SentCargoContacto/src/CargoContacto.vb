@@ -30,6 +30,7 @@ Public Class CargoContacto
 
         cnn = New SqlConnection
         cnn = ser.Abrir
+        Try
 
         ' The codCargo argument is always replaced by the next code from MaximoMas1, and that code
         ' is what gets returned. A result of 0 becomes 1.
@@ -46,7 +47,6 @@ Public Class CargoContacto
 
         ' There is no Catch here, so a failed insert reaches the caller as an exception, after the
         ' connection is closed.
-        Try
 
 
             sql = ""
@@ -157,8 +157,11 @@ Public Class CargoContacto
         da = New SqlDataAdapter("SELECT CODCARGO FROM CARGOCONTACTO WHERE CODEMPRESA = " _
                                         & cod_empresa, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
@@ -173,8 +176,11 @@ Public Class CargoContacto
                                 & codigo_de_busqueda & " AND CODEMPRESA = " _
                                 & cod_empresa, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 End Class
