@@ -37,7 +37,7 @@ Public Class Preparador
             ' The new key is the highest CODPREPARADOR in the whole table plus one, not per
             ' company: with a maximum of 41 the row gets 42, and an empty table starts at 1.
             sql = "DECLARE @CODIGO AS NUMERIC(18) " _
-                & "SET @CODIGO = (SELECT ISNULL(MAX(CODPREPARADOR), 0) + 1 FROM PREPARADOR) " _
+                & "SET @CODIGO = (SELECT ISNULL(MAX(CODPREPARADOR), 0) + 1 FROM PREPARADOR WITH (UPDLOCK, HOLDLOCK)) " _
                 & "INSERT INTO PREPARADOR(CODPREPARADOR, NUMPREPARADOR, DESPREPARADOR, CODUSUARIO, CODEMPRESA, FECGRA) " _
                 & "VALUES(@CODIGO, @NUMPREPARADOR, @DESPREPARADOR, " & codUsuario & ", " & codEmpresa & ", GETDATE() )"
 
@@ -175,6 +175,7 @@ Public Class Preparador
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
