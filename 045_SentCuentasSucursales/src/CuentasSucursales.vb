@@ -89,19 +89,19 @@ Public Class CuentasSucursales
         ' Any account text that converts to the number zero is stored as NULL. The "NULL" marker
         ' is turned into DBNull.Value in the parameters below, so a caller passing the literal
         ' text "NULL" gets the same result.
-        If CuentaMercaderia = 0.0 Then
+        Try
+        If CuentaMercaderia <> "NULL" AndAlso CuentaMercaderia = 0.0 Then
             CuentaMercaderia = "NULL"
         End If
-        If CuentaVenta = 0.0 Then
+        If CuentaVenta <> "NULL" AndAlso CuentaVenta = 0.0 Then
             CuentaVenta = "NULL"
         End If
-        If CuentaCosto = 0.0 Then
+        If CuentaCosto <> "NULL" AndAlso CuentaCosto = 0.0 Then
             CuentaCosto = "NULL"
         End If
         command.Parameters.AddWithValue("@CUENTAVENTA", IIf(CuentaVenta = "NULL", DBNull.Value, CuentaVenta))
         command.Parameters.AddWithValue("@CUENTACOSTO", IIf(CuentaCosto = "NULL", DBNull.Value, CuentaCosto))
         command.Parameters.AddWithValue("@CUENTAMERCADERIA", IIf(CuentaMercaderia = "NULL", DBNull.Value, CuentaMercaderia))
-        Try
             sql = ""
             ' The insert and the OFERTA update run as one batch under the same transaction, so
             ' both happen or neither does. OFERTA defaults to 0, so a caller that omits it resets
@@ -225,6 +225,7 @@ Public Class CuentasSucursales
         'Inscribir command de transacción al comando
         command.Connection = cnn
         command.Transaction = myTrans
+        Try
         If CuentaMercaderia = 0.0 Then
             CuentaMercaderia = "NULL"
         End If
@@ -237,7 +238,6 @@ Public Class CuentasSucursales
         command.Parameters.AddWithValue("@CUENTAVENTA", IIf(CuentaVenta = "NULL", DBNull.Value, CuentaVenta))
         command.Parameters.AddWithValue("@CUENTACOSTO", IIf(CuentaCosto = "NULL", DBNull.Value, CuentaCosto))
         command.Parameters.AddWithValue("@CUENTAMERCADERIA", IIf(CuentaMercaderia = "NULL", DBNull.Value, CuentaMercaderia))
-        Try
             sql = ""
             'definir y ejecutar sentencia SQL
             sql = ""
@@ -279,9 +279,12 @@ Public Class CuentasSucursales
         da = New SqlDataAdapter(sql, cnn)
         'llenar dataset
         ds = New DataSet
-        da.Fill(ds)
-        'cerrar la conexión
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            'cerrar la conexión
+            ser.Cerrar(cnn)
+        End Try
         'devolver el dataset con la estructura solicitada
         Return ds
     End Function
@@ -296,9 +299,12 @@ Public Class CuentasSucursales
         da = New SqlDataAdapter("SELECT P.CODPRODUCTO AS CODPRODUCTO, RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) + ' - ' + RTRIM(R.DESRUBRO) + ' - ' + ISNULL(RTRIM(C.DESCOLOR),'') + ' - ' + ISNULL(RTRIM(T.DESTALLE),'') AS DESPRODUCTO, ISNULL(P.OFERTA,0) AS OFERTA FROM PRODUCTOS P INNER JOIN RUBRO R ON P.CODRUBRO=R.CODRUBRO LEFT OUTER JOIN COLOR C ON P.NUMCOLOR=C.NUMCOLOR AND P.COL_CODEMPRESA=C.CODEMPRESA LEFT OUTER JOIN TALLE T ON P.NUMTALLE=T.NUMTALLE AND P.TAL_CODEMPRESA=T.CODEMPRESA WHERE P.CODPRODUCTO = " & codigo_de_busqueda & " AND P.CODEMPRESA = " & empcodigo & "" & "", cnn)
         'llenar dataset
         ds = New DataSet
-        da.Fill(ds)
-        'cerrar la conexión
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            'cerrar la conexión
+            ser.Cerrar(cnn)
+        End Try
         'devolver el dataset con la estructura solicitada
         Return ds
     End Function
@@ -331,9 +337,9 @@ Public Class CuentasSucursales
 
             Finally
                 dr.Close()
-                ser.Cerrar(cnn)
             End Try
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
     ''' <summary>
@@ -362,9 +368,9 @@ Public Class CuentasSucursales
 
             Finally
                 dr.Close()
-                ser.Cerrar(cnn)
             End Try
         Finally
+            ser.Cerrar(cnn)
         End Try
     End Function
     ''' <summary>
