@@ -21,6 +21,7 @@ Public Class Iva
     Private b As Date
 
     Function Insertar(ByVal codUsuario As Integer, ByVal EmpCodigo As String, ByVal numIva As String, ByVal desIva As String, ByVal PorcentajeIVa As String, ByVal Coeficiente As String, ByVal Prioridad As String, ByVal Codigo_Cuenta_Debito As String, ByVal Codigo_Cuenta_Credito As String) As Integer
+        Dim esPrioritario As Boolean = (Prioridad = 1)
         cnn = New SqlClient.SqlConnection
         cnn = ser.Abrir
         Dim BAMAXI As Long
@@ -44,9 +45,9 @@ Public Class Iva
             Codigo_Cuenta_Credito = "NULL"
         End If
 
-        ' Prioridad is compared as a number. Text that is not numeric raises here, outside the
-        ' Try, so the exception reaches the caller instead of a 0 return.
-        If Prioridad = 1 Then
+        ' Prioridad is compared as a number before the connection is opened. Text that is not
+        ' numeric raises there, so the exception reaches the caller instead of a 0 return.
+        If esPrioritario Then
             ' This step runs before the insert and outside its Try. If the insert then fails, the
             ' company's priority rows have already been passed through EstablerPrioridad.
             If sentFuncion.ExistePrioridad(PrioridadLabel, "CODIVA", EmpCodigo, "codempresa", "prioridad") Then
@@ -109,6 +110,7 @@ Public Class Iva
     End Function
 
     Function Modificar(ByVal codIva As Integer, ByVal codUsuario As Integer, ByVal EmpCodigo As Long, ByVal numIva As String, ByVal desIva As String, ByVal PorcentajeIva As String, ByVal Coeficiente As String, ByVal Prioridad As String, ByVal Codigo_Cuenta_Debito As String, ByVal Codigo_Cuenta_Credito As String) As Boolean
+        Dim esPrioritario As Boolean = (Prioridad = 1)
         cnn = New SqlClient.SqlConnection
         cnn = ser.Abrir()
         b = Date.Parse(Now, formato)
@@ -119,7 +121,7 @@ Public Class Iva
 
         ' As in Insertar, this runs before the update and outside its Try, so a failed update does
         ' not undo it.
-        If Prioridad = 1 Then
+        If esPrioritario Then
             If sentFuncion.ExistePrioridad(PrioridadLabel, "CODIVA", EmpCodigo, "codempresa", "prioridad") Then
                 sentFuncion.EstablerPrioridad(PrioridadLabel, codUsuario, EmpCodigo, "CODUSUARIO", "FECGRA", "codempresa", "prioridad", 0)
             End If
