@@ -38,7 +38,7 @@ Public Class DepartamentoIxmelix
             ' The new key is MAX(CODDEPARTAMENTO) + 1 over the whole table, not per company, and
             ' ISNULL makes an empty table start at 1. For example, a highest key of 7 gives 8.
             sql = "DECLARE @CODIGO AS NUMERIC(18) SET " & _
-                  "@CODIGO = (SELECT ISNULL(MAX(CODDEPARTAMENTO), 0) + 1 FROM DepartamentoIxmelix) " & _
+                  "@CODIGO = (SELECT ISNULL(MAX(CODDEPARTAMENTO), 0) + 1 FROM DepartamentoIxmelix WITH (UPDLOCK, HOLDLOCK)) " & _
                   "INSERT INTO DepartamentoIxmelix(CODDEPARTAMENTO, NUMDEPARTAMENTO, DESDEPARTAMENTO, CODPAIS, CODUSUARIO, CODEMPRESA, FECGRA) " & _
                   "VALUES(@CODIGO, @NUMDEPARTAMENTO, @DESDEPARTAMENTO, " & codPais & ", " & codUsuario & ", " & codEmpresa & ", GETDATE() )"
             cmd.CommandText = sql
@@ -205,6 +205,8 @@ Public Class DepartamentoIxmelix
 
         Catch ex As Exception
 
+        Finally
+            ser.Cerrar(sqlc)
         End Try
 
         Return dtCargarPais
