@@ -196,9 +196,11 @@ Public Class Vehiculos
         sql = "SELECT codVehiculo FROM Vehiculos WHERE CodEmpresa = " & Codigo_De_Empresa & " ORDER BY NumVehiculo"
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
         Return ds
     End Function
@@ -232,10 +234,10 @@ Public Class Vehiculos
             da = New SqlDataAdapter(sql, cnn)
             ds = New DataSet
             da.Fill(ds)
-
-            ser.Cerrar(cnn)
         Catch ex As Exception
             MsgBox("Error:" & ex.ToString)
+        Finally
+            ser.Cerrar(cnn)
         End Try
         Return ds
     End Function
