@@ -51,8 +51,8 @@ Public Class SentComisionVendedor
             cmd.Parameters.Clear()
             ' Concatenating "" turns a Nothing argument into an empty string before it is bound.
             cmd.Parameters.AddWithValue("@NUMCOMISION", NumComision & "")
-            cmd.Parameters.AddWithValue("@IMPORTEDESDE", ImporteDesde & "")
-            cmd.Parameters.AddWithValue("@IMPORTEHASTA", ImporteHasta & "")
+            cmd.Parameters.AddWithValue("@IMPORTEDESDE", Replace(ImporteDesde, ".", "") & "")
+            cmd.Parameters.AddWithValue("@IMPORTEHASTA", Replace(ImporteHasta, ".", "") & "")
             cmd.Parameters.AddWithValue("@PORCENCOMI", porcentaje & "")
 
             cmd.ExecuteNonQuery()
@@ -90,8 +90,8 @@ Public Class SentComisionVendedor
         myTrans = sqlc.BeginTransaction(IsolationLevel.ReadCommitted, "ModificarComisionVendedor")
         cmd.Connection = sqlc
         cmd.Transaction = myTrans
-        ' Dots are stripped only when modifying, so "1.500" is stored as "1500". Insertar passes
-        ' its amounts through unchanged.
+        ' Dots are stripped, so "1.500" is stored as "1500". Insertar strips them the same
+        ' way.
         Dim importeD As String = Replace(ImporteDesde, ".", "")
         Dim importeH As String = Replace(ImporteHasta, ".", "")
         Try
