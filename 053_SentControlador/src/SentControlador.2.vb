@@ -687,10 +687,10 @@ Public Class SentControlador
             cmd.Connection = sqlc
             cmd.CommandText = sql
             da = New SqlDataAdapter(cmd)
-            ' A failed query is not reported. The caller receives the table as Fill left it, which
-            ' is empty if nothing was read.
+            ' A failed query is raised to the caller once the connection has been closed.
             da.Fill(dtCodigo)
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -715,6 +715,7 @@ Public Class SentControlador
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
