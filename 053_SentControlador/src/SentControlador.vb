@@ -800,9 +800,10 @@ dtErrores As DataTable
             cmd.Connection = sqlc
             cmd.CommandText = sql
             da = New SqlClient.SqlDataAdapter(cmd)
-            ' Errors are swallowed, so a failed query returns the table empty.
+            ' Errors reach the caller, so a failed query is not mistaken for an empty result.
             da.Fill(dtCodigo)
         Catch ex As Exception
+            Throw
 
         Finally
             ser.Cerrar(sqlc)
@@ -829,10 +830,10 @@ dtErrores As DataTable
             cmd.Connection = sqlc
             cmd.CommandText = sql
             da = New SqlClient.SqlDataAdapter(cmd)
-            ' As in DsRecorrerCodigo, a failure leaves the shared table empty without raising an
-            ' error.
+            ' As in DsRecorrerCodigo, a failure reaches the caller as an exception.
             da.Fill(dtDescripcion)
         Catch ex As Exception
+            Throw
 
         Finally
             ser.Cerrar(sqlc)
