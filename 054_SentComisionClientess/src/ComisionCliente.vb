@@ -128,14 +128,15 @@ Public Class ComisionCliente
         Try
             Dim i, j As Integer
             sql = ""
-            ' The new code is the company's highest code plus 1, counted per CODEMPRESA. For
-            ' example, codes 1 to 7 give 8, and a company with no commissions gets 1. The batch
+            ' The new code is the highest code over all companies plus 1, because the other
+            ' queries filter by code only. For example, codes 1 to 7 give 8, and an empty table
+            ' gives 1. The table is locked until commit so concurrent saves wait. The batch
             ' returns the code it used.
             sql = "DECLARE " & vbNewLine & _
                 "  @COMISION INTEGER " & vbNewLine & _
                 "SET @COMISION = (SELECT ISNULL(MAX(CODCOMISIONCLI),0) + 1 " & vbNewLine & _
-                "                 FROM COMISIONCLIVENCAB " & vbNewLine & _
-                "                 WHERE CODEMPRESA = @CODEMPRESA )" & vbNewLine & _
+                "                 FROM COMISIONCLIVENCAB WITH (UPDLOCK, HOLDLOCK) " & vbNewLine & _
+                "                 )" & vbNewLine & _
                 "INSERT INTO COMISIONCLIVENCAB(CODCOMISIONCLI, " & vbNewLine & _
                 "                              CODCLIENTE, " & vbNewLine & _
                 "                              CODEMPRESA, " & vbNewLine & _
