@@ -64,6 +64,41 @@ Public Class SentCreditos
 
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
+
+            If dtDetalle IsNot Nothing Then
+                For i As Integer = 0 To dtDetalle.Rows.Count - 1
+                    sql = ""
+                    sql = " DECLARE @CODAFECTADA NUMERIC(18) " & _
+                          "SET @CODAFECTADA = (SELECT ISNULL(MAX(CODAFECTADA),0) FROM CREDITOSCHEQUE)  + 1 " & _
+                          "INSERT INTO CREDITOSCHEQUE(CODAFECTADA, CODCREDITO, CODBANCO, NUMCHEQUE) " & _
+                                "VALUES (@CODAFECTADA, " & codigo & ", @CodBancoCheque" & i & ", @NumCheque" & i & ")"
+                    cmd.Parameters.AddWithValue("@CodBancoCheque" & i, dtDetalle.Rows(i)("CODBANCO"))
+                    cmd.Parameters.Add("@NumCheque" & i, SqlDbType.VarChar).Value = dtDetalle.Rows(i)("NUMCHEQUE") & ""
+                    cmd.CommandText = sql
+                    cmd.ExecuteNonQuery()
+                Next
+            End If
+
+            If dtBilletes IsNot Nothing AndAlso dtBilletes.Rows.Count > 0 Then
+                sql = "DECLARE @CODDESGLOSE NUMERIC(9) " & _
+                        " SET @CODDESGLOSE = (SELECT ISNULL(MAX(CODDESGLOSE),0) + 1 FROM DESGLOSEBILLETE) " & _
+                        " INSERT INTO DESGLOSEBILLETE (CODDESGLOSE, CODCREDITO, CODEMPRESA, CODUSUARIO, FECGRA) " & _
+                        " VALUES(@CODDESGLOSE, " & codigo & ", " & codempresa & ", " & codusuario & ", GETDATE()) " & _
+                        " INSERT INTO DESGLOSEBILLETEDETALLE (CODDESGLOSE, CODMONEDA, IMPORTE) " & _
+                        " VALUES(@CODDESGLOSE, " & CodMoneda & ", @Efectivo ) "
+                For i As Integer = 0 To dtBilletes.Rows.Count - 1
+                    Dim importeString As String = dtBilletes.Rows(i)("VALOR")
+                    importeString = importeString.Replace(".", "")
+                    importeString = importeString.Replace(",", ".")
+                    sql = sql & " INSERT INTO DESGLOSEBILLETEDET(CODDESGLOSE, CODMONEDA, CODBILLETE, CANTIDAD, IMPORTE) " & _
+                            " VALUES (@CODDESGLOSE, " & CodMoneda & ", @CodBillete" & i & ",  @Cantidad" & i & ", @Valor" & i & "  )"
+                    cmd.Parameters.AddWithValue("@CodBillete" & i, dtBilletes.Rows(i)("CODBILLETE"))
+                    cmd.Parameters.AddWithValue("@Cantidad" & i, dtBilletes.Rows(i)("CANTIDAD"))
+                    cmd.Parameters.Add("@Valor" & i, SqlDbType.VarChar).Value = importeString
+                Next
+                cmd.CommandText = sql
+                cmd.ExecuteNonQuery()
+            End If
             cmd.Parameters.Clear()
 
             auditoria.InsertarMovimiento("Depósitos", sentfuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", codsucursal, codempresa), "Tipo Crédito = " & sentfuncion.Descripcion_Tabla("DESTIPOCREDITO", "TIPOCREDITO", "CODTIPOCREDITO", CodTipoCredito, codempresa) & " Detalle = " & detalle, numdeposito & " Cuenta = " & numcuenta & " Banco = " & sentfuncion.Descripcion_Tabla("DESBANCO", "BANCO", "CODBANCO", CodBanco, codempresa),
