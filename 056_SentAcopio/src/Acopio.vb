@@ -221,11 +221,14 @@ Public Class Acopio
               " INNER JOIN TIPOCOMPROBANTE TC ON A.CODCOMPROBANTE = TC.CODCOMPROBANTE " & vbCrLf &
               " INNER JOIN VENDEDOR VD ON A.CODVENDEDOR = VD.CODVENDEDOR " & vbCrLf &
               " WHERE A.CODACOPIO = @codigo AND A.CODEMPRESA = " & codigo_empresa & " "
-        da = New SqlDataAdapter(sql, cnn)
-        da.SelectCommand.Parameters.AddWithValue("@codigo", If(codigo_de_busqueda, ""))
-        ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da = New SqlDataAdapter(sql, cnn)
+            da.SelectCommand.Parameters.AddWithValue("@codigo", If(codigo_de_busqueda, ""))
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
@@ -307,7 +310,7 @@ Public Class Acopio
 
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
         End Try
@@ -443,6 +446,7 @@ Public Class Acopio
             da.Fill(dtCodigo)
 
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -476,7 +480,7 @@ Public Class Acopio
             da.Fill(dtDescripcion)
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -504,6 +508,7 @@ Public Class Acopio
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDetalle)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -521,9 +526,10 @@ Public Class Acopio
               "ORDER BY DESVENDEDOR "
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch
+            Throw
         Finally
         End Try
     End Function
@@ -542,6 +548,7 @@ Public Class Acopio
 
             Return dr
         Catch
+            Throw
         Finally
 
         End Try
