@@ -42,8 +42,10 @@ Partial Public Class Cobranzas
         Dim codCabecera As Long
 
 
-        ' The receipt number is the current highest plus one, and a result of 0 is replaced by 1.
-        codCabecera = sentfuncion.Maximo("CODCOBRANZA", "COBRANZAS") + 1
+        ' The receipt number is the current highest plus one, read inside the transaction with the
+        ' range held until commit, and a result of 0 is replaced by 1.
+        Comando.CommandText = "SELECT ISNULL(MAX(CODCOBRANZA),0) FROM COBRANZAS WITH (UPDLOCK, HOLDLOCK)"
+        codCabecera = CLng(Comando.ExecuteScalar()) + 1
         If codCabecera = 0 Then : codCabecera = 1 : End If
 
         Try
