@@ -77,6 +77,11 @@ Partial Public Class Cobranzas
             cmd.ExecuteNonQuery()
 
             sql = ""
+            sql = "DELETE FROM APLICACIONRECIBO WHERE CODCOBRANZA = @CodCobranza"
+            cmd.CommandText = sql
+            cmd.ExecuteNonQuery()
+
+            sql = ""
             sql = "DELETE FROM FACTURAAFECTADA WHERE CODCOBRANZA = @CodCobranza"
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
