@@ -277,11 +277,14 @@ Partial Public Class Cobranzas
                  "FROM COBRANZAS CO WHERE CO.CODCOBRANZA = " & Codigo_de_Busqueda & " AND CO.CODEMPRESA = @EMPRE " &
                  "GROUP BY CO.CODCOBRANZA"
         da = New SqlDataAdapter
-        da = New SqlDataAdapter(sql, cnn)
+        Try
+            da = New SqlDataAdapter(sql, cnn)
 
-        ds = New DataSet
-        da.Fill(ds)
-        BD.Cerrar(cnn)
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            BD.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
