@@ -104,8 +104,8 @@ Partial Public Class Cobranzas
                             "TIPCOBRO,  IMPORTECOBRO, SALDOCOBRO,FECHACOBRO, TOTALDESCUENTO, COTIZACION1, COTIZACION2, COTIZACION1MR, COTIZACION2MR, " &
                             "CODCLIENTE, CODCOBRADOR, MONEDARECIBO, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODMONEDA, FECGRA, VUELTOMR, FECHAPROCESO, IMPORTERECIBO, SALDORECIBO) " &
                             "VALUES(" & CodCobranza & ", @CodMoneda, @CodTipoCobro, " & " " & CodComprobante & ", @NumComprobante, @TipoCobro, @Importe, @Importe, " &
-                            "@FechaCobro, " & " " & TotalDescuento & ", @Cotizacion1, @Cotizacion2, @Cotizacion1MR , @Cotizacion2MR , " & " " & CodCliente & ", " & CodCobrador & ", " & CodMonedaCobro & ", " & CodUsuario & "," & CodEmpresa & "," & CodSucursal & ", " &
-                            " @CodMoneda, GETDATE(), " & Vuelto & ", @FechaProceso, @ImporteRecibo, @SaldoRecibo)"
+                            "@FechaCobro, " & " @TotalDescuento, @Cotizacion1, @Cotizacion2, @Cotizacion1MR , @Cotizacion2MR , " & " " & CodCliente & ", " & CodCobrador & ", " & CodMonedaCobro & ", " & CodUsuario & "," & CodEmpresa & "," & CodSucursal & ", " &
+                            " @CodMoneda, GETDATE(), @Vuelto, @FechaProceso, @ImporteRecibo, @SaldoRecibo)"
                         cmd.CommandText = sql
                         cmd.Parameters.Clear()
                         cmd.Parameters.AddWithValue("@CodMoneda", detFormaCobro.Rows(cont).Item("CODMONEDA"))
@@ -113,7 +113,9 @@ Partial Public Class Cobranzas
                         cmd.Parameters.AddWithValue("@Importe", importe)
                         cmd.Parameters.AddWithValue("@Cotizacion1", cotizacion1)
                         cmd.Parameters.AddWithValue("@Cotizacion2", cotizacion2)
-                        cmd.Parameters.AddWithValue("@ImporteRecibo", ImporteRecibo)
+                        cmd.Parameters.AddWithValue("@ImporteRecibo", importe_recibo)
+                        cmd.Parameters.AddWithValue("@TotalDescuento", TotalDescuento)
+                        cmd.Parameters.AddWithValue("@Vuelto", Vuelto)
                         cmd.Parameters.AddWithValue("@SaldoRecibo", Tentregado)
                         ' Nothing is replaced with an empty string because ADO.NET does not send a
                         ' parameter whose value is Nothing.
@@ -313,7 +315,7 @@ Partial Public Class Cobranzas
                     Dim importe As String = DetCheque.Rows(cont).Item("importe")
                     importe = importe.Replace(".", "")
                     importe = importe.Replace(",", ".")
-                    ' Unlike importe, the rates are not stripped of dots. They only go through
+                    ' Like importe, the rates are stripped of dots before going through
                     ' Funcion.Cadenas.Reemplazar with comma and point.
                     Dim cotizacion1 As String = DetCheque.Rows(cont).Item("cotizacion1")
                     Dim cotizacion2 As String = DetCheque.Rows(cont).Item("cotizacion2")
@@ -331,8 +333,8 @@ Partial Public Class Cobranzas
                     cmd.Parameters.AddWithValue("@CodMoneda", DetCheque.Rows(cont).Item("codmoneda"))
                     cmd.Parameters.AddWithValue("@CodTipoFP", DetCheque.Rows(cont).Item("codTipoFP"))
                     cmd.Parameters.AddWithValue("@Importe", importe)
-                    cmd.Parameters.AddWithValue("@Cotizacion1", Funcion.Cadenas.Reemplazar(cotizacion1, ",", "."))
-                    cmd.Parameters.AddWithValue("@Cotizacion2", Funcion.Cadenas.Reemplazar(cotizacion2, ",", "."))
+                    cmd.Parameters.AddWithValue("@Cotizacion1", Funcion.Cadenas.Reemplazar(cotizacion1.Replace(".", ""), ",", "."))
+                    cmd.Parameters.AddWithValue("@Cotizacion2", Funcion.Cadenas.Reemplazar(cotizacion2.Replace(".", ""), ",", "."))
                     cmd.Parameters.AddWithValue("@NumCheque", DetCheque.Rows(cont).Item("numerocheque").ToString())
                     cmd.Parameters.AddWithValue("@CodBanco", DetCheque.Rows(cont).Item("codbanco").ToString())
                     cmd.Parameters.AddWithValue("@FechaVcto", DetCheque.Rows(cont).Item("Vencimiento").ToString())
@@ -363,8 +365,8 @@ Partial Public Class Cobranzas
                     cmd.Parameters.AddWithValue("@CodTipoFP", DetTarjeta.Rows(cont).Item("codTipoFP"))
                     cmd.Parameters.AddWithValue("@CodTarjeta", DetTarjeta.Rows(cont).Item("codTarjeta"))
                     cmd.Parameters.AddWithValue("@Importe", importe)
-                    cmd.Parameters.AddWithValue("@Cotizacion1", Funcion.Cadenas.Reemplazar(cotizacion1, ",", "."))
-                    cmd.Parameters.AddWithValue("@Cotizacion2", Funcion.Cadenas.Reemplazar(cotizacion2, ",", "."))
+                    cmd.Parameters.AddWithValue("@Cotizacion1", Funcion.Cadenas.Reemplazar(cotizacion1.Replace(".", ""), ",", "."))
+                    cmd.Parameters.AddWithValue("@Cotizacion2", Funcion.Cadenas.Reemplazar(cotizacion2.Replace(".", ""), ",", "."))
                     cmd.Parameters.AddWithValue("@NumTarjeta", DetTarjeta.Rows(cont).Item("numeroTarjeta").ToString())
                     cmd.ExecuteNonQuery()
                 Next
@@ -393,8 +395,8 @@ Partial Public Class Cobranzas
                     ' CODMONEDA.
                     cmd.Parameters.AddWithValue("@CodMonedaNC", DetNCredito.Rows(cont).Item("codmoneda"))
                     cmd.Parameters.AddWithValue("@Importe", importe)
-                    cmd.Parameters.AddWithValue("@Cotizacion1", Funcion.Cadenas.Reemplazar(cotizacion1, ",", "."))
-                    cmd.Parameters.AddWithValue("@Cotizacion2", Funcion.Cadenas.Reemplazar(cotizacion2, ",", "."))
+                    cmd.Parameters.AddWithValue("@Cotizacion1", Funcion.Cadenas.Reemplazar(cotizacion1.Replace(".", ""), ",", "."))
+                    cmd.Parameters.AddWithValue("@Cotizacion2", Funcion.Cadenas.Reemplazar(cotizacion2.Replace(".", ""), ",", "."))
                     cmd.Parameters.AddWithValue("@NroCredito", DetNCredito.Rows(cont).Item("NroCredito").ToString())
                     cmd.ExecuteNonQuery()
                 Next
