@@ -74,6 +74,8 @@ Partial Public Class Cobranzas
             Dim j2 As Integer
             Dim j4 As Integer
             Dim j5 As Integer
+            Dim cuotaParcial As Integer = -1
+            Dim pagado As Decimal
 
             j1 = 0
             j2 = 0
@@ -116,11 +118,11 @@ Partial Public Class Cobranzas
                         DecimalMonedaPrincipal = detFormaCobro.Rows(j)("DecimalMonedaPrincipal")
 
                         ' When the previous form ran out of balance, j2 points one past the
-                        ' instalment it was paying at that moment. Stepping back one lets this
-                        ' form start on that instalment again. Its whole Importe is converted
-                        ' again, because this loop never lowers Importe.
+                        ' instalment it was paying at that moment. If that instalment was only
+                        ' partly covered, stepping back one lets this form start on it again.
+                        ' Only the part of its Importe not yet covered is converted.
                         If j1 <> 0 Then
-                            If j2 > 0 Then
+                            If j2 > 0 AndAlso j2 - 1 = cuotaParcial Then
                                 j2 = j2 - 1
                             End If
                         End If
@@ -135,6 +137,7 @@ Partial Public Class Cobranzas
                                 CodMoneda = DetFactura.Rows(var)("CODMONEDA")
                                 codventa = DetFactura.Rows(var)("COTIZACIONDEBITO")
                                 cotize = DetFactura.Rows(var)("Importe")
+                                If var = cuotaParcial Then cotize = cotize - pagado
                                 saldomonedaprincipal = DetFactura.Rows(var)("SALDOMONEDAPRINCIPAL")
                                 cuota = DetFactura.Rows(var)("CUOTA")
                                 CotizacionDia = DetFactura.Rows(var)("CotizacionDia")
@@ -151,10 +154,12 @@ Partial Public Class Cobranzas
                                     If Saldos1 > Saldos Then
                                         Saldos1 = Saldos
                                         Saldos = 0
+                                        cuotaParcial = var
                                     Else
                                         If Saldos1 <= Saldos Then
                                             Saldos = Saldos - Saldos1
                                             j3 = 1
+                                            cuotaParcial = -1
                                         End If
                                     End If
 
@@ -180,6 +185,13 @@ Partial Public Class Cobranzas
                                             Saldos1x = cotize
                                             Saldos1 = cotize
                                         End If
+                                    End If
+
+                                    If cuotaParcial = var Then
+                                        pagado = pagado + Saldos1x
+                                    Else
+                                        pagado = 0
+                                        j2 = var + 1
                                     End If
 
 
