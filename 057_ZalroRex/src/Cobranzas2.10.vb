@@ -122,27 +122,30 @@ Partial Public Class Cobranzas2
                 Next
             End If
 
-            ' The commit comes before the FACTURAAFECTADA insert, so that insert is not part of
-            ' tr.
-            tr.Commit()
-
-            ' Only the first invoice link is written back, with CODFORCOBRO fixed to 2.
-            sentfuncion.EjecutarConsultaRapida("INSERT FACTURAAFECTADA VALUES( " & dtFacturaAfectada.Rows(0).Item(0) & ", " _
-                                                   & dtFacturaAfectada.Rows(0).Item(1) & ", " _
-                                                   & dtFacturaAfectada.Rows(0).Item(2) & ", " _
-                                                   & dtFacturaAfectada.Rows(0).Item(3) & ", " _
-                                                   & dtFacturaAfectada.Rows(0).Item(4) & ", " _
+            ' The FACTURAAFECTADA insert runs through comando inside tr, before the commit.
+            ' Every invoice link is written back, with CODFORCOBRO fixed to 2.
+            For f As Integer = 0 To dtFacturaAfectada.Rows.Count - 1
+                comando.Parameters.Clear()
+                comando.CommandText = "INSERT FACTURAAFECTADA VALUES( " & dtFacturaAfectada.Rows(f).Item(0) & ", " _
+                                                   & dtFacturaAfectada.Rows(f).Item(1) & ", " _
+                                                   & dtFacturaAfectada.Rows(f).Item(2) & ", " _
+                                                   & dtFacturaAfectada.Rows(f).Item(3) & ", " _
+                                                   & dtFacturaAfectada.Rows(f).Item(4) & ", " _
                                                    & "2, " _
-                                                   & dtFacturaAfectada.Rows(0).Item(6) & ", " _
-                                                   & dtFacturaAfectada.Rows(0).Item(7) & ", " _
-                                                   & CStr(dtFacturaAfectada.Rows(0).Item(8).ToString.Replace(",", ".")) & ", " _
-                                                   & "'" & dtFacturaAfectada.Rows(0).Item(9) & "')")
+                                                   & dtFacturaAfectada.Rows(f).Item(6) & ", " _
+                                                   & dtFacturaAfectada.Rows(f).Item(7) & ", " _
+                                                   & CStr(dtFacturaAfectada.Rows(f).Item(8).ToString.Replace(",", ".")) & ", " _
+                                                   & "'" & dtFacturaAfectada.Rows(f).Item(9) & "')"
+                comando.ExecuteNonQuery()
+            Next
+
+            tr.Commit()
 
         Catch ex As Exception
             Try
                 ' The name must match the one given to BeginTransaction.
                 tr.Rollback("ModificaCobro")
-            Catch exRoll As SqlException
+            Catch exRoll As Exception
                 ' A null Connection means the transaction is already finished. That rollback error
                 ' is then skipped and only the original error is shown.
                 If tr.Connection Is Nothing Then
