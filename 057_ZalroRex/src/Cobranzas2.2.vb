@@ -45,7 +45,8 @@ Partial Public Class Cobranzas2
         cmd.Transaction = trans
         ' The receipt code is the current maximum plus one, computed before the Try. An exception
         ' here does not reach the Catch below. A result of 0 is turned into 1.
-        Dim codmaxcob As Long = sentfuncion.Maximo("CODCOBRANZA", "COBRANZAS") + 1
+        cmd.CommandText = "SELECT ISNULL(MAX(CODCOBRANZA), 0) + 1 FROM COBRANZAS WITH (UPDLOCK, HOLDLOCK)"
+        Dim codmaxcob As Long = Convert.ToInt64(cmd.ExecuteScalar())
         If codmaxcob = 0 Then
             codmaxcob = 1
         End If
@@ -505,8 +506,8 @@ Partial Public Class Cobranzas2
                         cmd.Parameters.AddWithValue("@CodBanco", DetCheque.Rows(ContinuaIteracionCheque).Item("codbanco"))
                         cmd.Parameters.AddWithValue("@FechaVcto", DetCheque.Rows(ContinuaIteracionCheque).Item("Vencimiento"))
                         cmd.Parameters.AddWithValue("@Importe", cantidad)
-                        cmd.Parameters.AddWithValue("@Cotizacion1", Funcion.Cadenas.Reemplazar(Cotizacion1MRx, ",", "."))
-                        cmd.Parameters.AddWithValue("@Cotizacion2", Funcion.Cadenas.Reemplazar(Cotizacion2MRx, ",", "."))
+                        cmd.Parameters.AddWithValue("@Cotizacion1", Funcion.Cadenas.Reemplazar(Cotizacion1MRx.Replace(".", ""), ",", "."))
+                        cmd.Parameters.AddWithValue("@Cotizacion2", Funcion.Cadenas.Reemplazar(Cotizacion2MRx.Replace(".", ""), ",", "."))
                         cmd.Parameters.AddWithValue("@Librador", DetCheque.Rows(ContinuaIteracionCheque).Item("librador"))
                         cmd.CommandText = sql
                         cmd.ExecuteNonQuery()
@@ -549,8 +550,8 @@ Partial Public Class Cobranzas2
                         cmd.Parameters.AddWithValue("@NumTarjeta", DetTarjeta.Rows(ContinuaIteracionTarjeta).Item("numeroTarjeta"))
                         cmd.Parameters.AddWithValue("@CodMonedaTar", DetTarjeta.Rows(ContinuaIteracionTarjeta).Item("codmoneda"))
                         cmd.Parameters.AddWithValue("@Importe", cantidad)
-                        cmd.Parameters.AddWithValue("@Cotizacion1", Funcion.Cadenas.Reemplazar(Cotizacion1MRx, ",", "."))
-                        cmd.Parameters.AddWithValue("@Cotizacion2", Funcion.Cadenas.Reemplazar(Cotizacion2MRx, ",", "."))
+                        cmd.Parameters.AddWithValue("@Cotizacion1", Funcion.Cadenas.Reemplazar(Cotizacion1MRx.Replace(".", ""), ",", "."))
+                        cmd.Parameters.AddWithValue("@Cotizacion2", Funcion.Cadenas.Reemplazar(Cotizacion2MRx.Replace(".", ""), ",", "."))
                         cmd.CommandText = sql
                         cmd.ExecuteNonQuery()
 
@@ -592,8 +593,8 @@ Partial Public Class Cobranzas2
                         cmd.Parameters.AddWithValue("@NumNotaCredito", DetNCredito.Rows(ContinuaIteracionNCredito).Item("NroCredito"))
                         cmd.Parameters.AddWithValue("@CodMonedaNC", DetNCredito.Rows(ContinuaIteracionNCredito).Item("codmoneda"))
                         cmd.Parameters.AddWithValue("@Importe", cantidad)
-                        cmd.Parameters.AddWithValue("@Cotizacion1", Funcion.Cadenas.Reemplazar(Cotizacion1MRx, ",", "."))
-                        cmd.Parameters.AddWithValue("@Cotizacion2", Funcion.Cadenas.Reemplazar(Cotizacion2MRx, ",", "."))
+                        cmd.Parameters.AddWithValue("@Cotizacion1", Funcion.Cadenas.Reemplazar(Cotizacion1MRx.Replace(".", ""), ",", "."))
+                        cmd.Parameters.AddWithValue("@Cotizacion2", Funcion.Cadenas.Reemplazar(Cotizacion2MRx.Replace(".", ""), ",", "."))
                         cmd.CommandText = sql
                         cmd.ExecuteNonQuery()
 
