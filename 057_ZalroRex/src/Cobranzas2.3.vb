@@ -55,7 +55,7 @@ Partial Public Class Cobranzas2
                         sql = "UPDATE FACTURACOBRAR SET SALDOCUOTA = SALDOCUOTA + @Importe" & _
                                 " WHERE CODVENTA = @CodVenta "
                         myCMD.Parameters.Clear()
-                        myCMD.Parameters.AddWithValue("@Importe", Decimal.Parse(ImporteRecibo, CultureInfo.InvariantCulture))
+                        myCMD.Parameters.AddWithValue("@Importe", Decimal.Parse(cant, CultureInfo.InvariantCulture))
                         myCMD.Parameters.AddWithValue("@CodVenta", CodVenta)
                         myCMD.CommandText = sql
                         myCMD.ExecuteNonQuery()
