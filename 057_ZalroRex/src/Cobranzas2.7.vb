@@ -63,10 +63,12 @@ Partial Public Class Cobranzas2
         da.SelectCommand.Parameters.AddWithValue("@PCODPAGARE", CodPagare)
         ds = New DataSet
         ' Fill leaves an already open connection open, so it is closed below.
-        da.Fill(ds)
-
-        cnn.Close()
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            cnn.Close()
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
@@ -107,10 +109,12 @@ Partial Public Class Cobranzas2
         da.SelectCommand.Parameters.AddWithValue("@PCODPAGARE", CodPagare)
         da.SelectCommand.Parameters.AddWithValue("@PCODCUOTA", CodCuota)
         ds = New DataSet
-        da.Fill(ds)
-
-        cnn.Close()
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            cnn.Close()
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
