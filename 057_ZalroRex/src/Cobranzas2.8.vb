@@ -70,13 +70,14 @@ Partial Public Class Cobranzas2
                                      "VALUES(@CODIGO, " & detFormaCobro.Rows(i).Item("CODMONEDA") & "," & detFormaCobro.Rows(i).Item("CODTIPOCOBRO") & ", " &
                                      " " & CodComprobante & ", @NUMCOMPROBANTE, @TIPCOBRO, " &
                                      "@IMPORTECOBRO, @IMPORTECOBRO, @FECHACOBRO, " &
-                                     " " & TotalDescuento & ", @COTIZACION1, @COTIZACION2, @COTIZACION1MR , @COTIZACION2MR , " &
+                                     " @TOTALDESCUENTO, @COTIZACION1, @COTIZACION2, @COTIZACION1MR , @COTIZACION2MR , " &
                                      " " & CodCliente & ", " & CodCobrador & ", " & CodMonedaCobro & ", " & CodUsuario & ", " & CodEmpresa & ", " & CodSucursal & ", " &
                                      " " & detFormaCobro.Rows(i).Item("CODMONEDA") & ", GETDATE(), @VUELTOMR, " &
                                      "@FECHAPROCESO, @IMPORTERECIBO, @SALDORECIBO, @OP) " & vbCrLf &
                                      " SELECT @CODIGO AS CODIGO "
                         cmd.Parameters.AddWithValue("@NUMCOMPROBANTE", NumComprobante)
                         cmd.Parameters.AddWithValue("@TIPCOBRO", TipoCobro)
+                        cmd.Parameters.AddWithValue("@TOTALDESCUENTO", TotalDescuento)
                         cmd.Parameters.AddWithValue("@IMPORTECOBRO", importeCobrado)
                         cmd.Parameters.AddWithValue("@FECHACOBRO", FechaCobro)
                         cmd.Parameters.AddWithValue("@COTIZACION1", cotizacion1)
@@ -207,7 +208,7 @@ Partial Public Class Cobranzas2
                     If sentfuncion.Descripcion_Tabla("NUMFORCOBRO", "TIPOFORMACOBRO", "CODFORCOBRO", CLng(DetCheque.Rows(i).Item("codTipoFP")), CodEmpresa) = "D" And DetCheque.Rows(i).Item("numerocheque") = "" Then
                         sql = "" : sql = "DECLARE @CODIGO AS NUMERIC(18) ,@CONDICION INTEGER, @NUMEROCOMPROBANTE VARCHAR(20) " &
                               "  SET @CONDICION = 10 " & vbCrLf &
-                              " SET @CODIGO = (SELECT ISNULL(MAX(ULTIMO), 0) + 1 FROM DETPC WHERE IP = '999' AND CODEMPRESA = 1 " &
+                              " SET @CODIGO = (SELECT ISNULL(MAX(ULTIMO), 0) + 1 FROM DETPC WHERE IP = '999' AND CODEMPRESA = " & CodEmpresa & " " &
                               " AND CODSUCURSAL = (SELECT CODSUCURSAL FROM SUCURSAL WHERE NUMSUCURSAL = '001') " &
                               " AND CODCOMPROBANTE =  (SELECT CODCOMPROBANTE FROM TIPOCOMPROBANTE WHERE NUMTIPOCOMPRO = 'CD') )" &
                                      "WHILE @CONDICION = 10 " & vbCrLf &
