@@ -73,6 +73,7 @@ Partial Public Class Cobranzas2
             HizoCredito = 0
             Salir = 0
             Existe = 0
+            Dim aplicadoFactura(DetFactura.Rows.Count - 1) As Decimal
             ' First pass: each form of collection pays invoices in order, starting at j. j carries
             ' over between forms, so the next form picks up where the previous one stopped.
             If detFormaCobro.Rows.Count > 0 Then
@@ -136,7 +137,7 @@ Partial Public Class Cobranzas2
                                     ' Converts the invoice amount with its debit rate, rounded to
                                     ' the invoice's decimals. For example, 100 at a rate of 7000
                                     ' with 0 decimals gives 700000.
-                                    totalAsignado = Math.Round(totalAsignado * cotizacionDebito, decimalesFactura)
+                                    totalAsignado = Math.Round(totalAsignado * cotizacionDebito, decimalesFactura) - aplicadoFactura(indFactura)
                                     ' The share is capped at what is left of this form, and that
                                     ' remainder drops to 0 when the form is used up.
                                     If totalAsignado > totalFormCobro Then
@@ -147,6 +148,7 @@ Partial Public Class Cobranzas2
                                         EsMenor = 1
                                     End If
                                     montoMonedaPrincipal = totalAsignado
+                                    aplicadoFactura(indFactura) += totalAsignado
                                     ' This is the amount taken off the receipt's SALDOCOBRO. For
                                     ' example, 700000 / 7000 with 2 decimals gives 100.
                                     montoDolares = Math.Round(totalAsignado / CotizacionAplicada1, CantidadDecimales)
@@ -259,7 +261,7 @@ Partial Public Class Cobranzas2
                             ' PAGARECUOTAS and PAGARE.
                             If DetFactura.Rows(i)("CodPagare") = 0 Then
                                 sql = ""
-                                sql = "SELECT MAX(CODAFECTADA)AS MAXAFECTADA FROM FACTURAAFECTADA"
+                                sql = "SELECT MAX(CODAFECTADA)AS MAXAFECTADA FROM FACTURAAFECTADA WITH (UPDLOCK, HOLDLOCK)"
                                 cmd.CommandText = sql
                                 ' The next CODAFECTADA is read as MAX + 1 in the same transaction.
                                 dr = cmd.ExecuteReader
