@@ -178,6 +178,7 @@ UPDATE DETPC SET ULTIMO =  @NUMORDEN WHERE IP = @IPMAQUINA AND CODEMPRESA = " & 
         cmd = New SqlCommand
 
         cnn = ser.Abrir
+        Try
         myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "EliminarPagareSimple")
         cmd.Connection = cnn
         cmd.Transaction = myTrans
@@ -204,6 +205,12 @@ UPDATE DETPC SET ULTIMO =  @NUMORDEN WHERE IP = @IPMAQUINA AND CODEMPRESA = " & 
         myTrans.Commit()
         ' True is the only return value; failures reach the caller as exceptions.
         Return True
+        Catch ex As Exception
+            If cmd.Transaction IsNot Nothing Then myTrans.Rollback()
+            Throw
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
     End Function
 
@@ -279,7 +286,7 @@ WHERE PS.CODPAGARE = " & codigo_de_busqueda
                ISNULL(V.NUMVENTA,'') AS NUMVENTA,
                ISNULL(TOTALVENTA,0) AS TOTALVENTA
                FROM PAGARESDETALLE PGS 
-               LEFT JOIN PAGARE PG ON PGS.CODPAGARE = PG.CODPAGARE
+               LEFT JOIN PAGARES PG ON PGS.CODPAGARE = PG.CODPAGARE
                INNER JOIN TIPOCOMPROBANTE TC ON PGS.CODCOMPROBANTE = TC.CODCOMPROBANTE
                INNER JOIN VENTAS V ON PGS.CODVENTA = V.CODVENTA 
 WHERE PGS.CODPAGARE = " & codigo
