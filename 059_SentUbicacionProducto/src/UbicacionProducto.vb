@@ -165,8 +165,8 @@ Public Class UbicacionProducto
                 If CBool(dr.HasRows) = False Then : Return False : End If
                 Return True
             Catch
-            Finally : dr.Close() : ser.Cerrar(cnn) : End Try
-            Finally : End Try
+            Finally : dr.Close() : End Try
+            Finally : ser.Cerrar(cnn) : End Try
         End With
 
     End Function
@@ -182,8 +182,11 @@ Public Class UbicacionProducto
         ds = New DataSet
         ' Fill leaves an already open connection open, so the Cerrar call after it is still
         ' needed.
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
@@ -197,8 +200,11 @@ Public Class UbicacionProducto
         sql = "" : sql = "SELECT RTRIM(DESPRODUCTO) AS DESPRODUCTO, RTRIM(CODIGOBARRA) AS CODIGOBARRA FROM PRODUCTOS WHERE CODPRODUCTO = " & codigo_producto & "" & ""
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
@@ -213,8 +219,11 @@ Public Class UbicacionProducto
         sql = "" : sql = "SELECT S.CODSUCURSAL AS CODSUCURSAL, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, S.DESSUCURSAL AS DESSUCURSAL, RTRIM(PS.UBICACION) AS UBICACION FROM SUCURSAL S, PRODUCTOSUCURSAL PS WHERE PS.CODSUCURSAL = S.CODSUCURSAL AND PS.CODPRODUCTO = " & codigo_producto & " ORDER BY PS.CODPRODUCTO"
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
