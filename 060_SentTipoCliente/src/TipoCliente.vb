@@ -78,11 +78,12 @@ Public Class TipoCliente
         strFecha = b
         Try
             sql = ""
-            sql = "UPDATE TIPOCLIENTE SET CODUSUARIO = @CODUSUARIO, " & _
+            sql = "UPDATE TIPOCLIENTE SET CODUSUARIO = @CODUSUARIO, NUMTIPOCLIENTE = @NUMTIPOCLIENTE, " & _
                 "DESTIPOCLIENTE = @DESTIPOCLIENTE, FECGRA = @FECGRA " & _
                 "WHERE CODTIPOCLIENTE = @CODTIPOCLIENTE"
             cmd = New SqlClient.SqlCommand(sql, cnn)
             cmd.Parameters.AddWithValue("@CODUSUARIO", CStr(codUsuario))
+            cmd.Parameters.AddWithValue("@NUMTIPOCLIENTE", If(numTipoCliente, ""))
             cmd.Parameters.AddWithValue("@DESTIPOCLIENTE", If(desTipoCliente, ""))
             cmd.Parameters.AddWithValue("@FECGRA", strFecha)
             cmd.Parameters.AddWithValue("@CODTIPOCLIENTE", CStr(codTipoCliente))
@@ -100,8 +101,11 @@ Public Class TipoCliente
         da = New SqlDataAdapter
         da = New SqlDataAdapter("SELECT CODTIPOCLIENTE FROM TIPOCLIENTE WHERE CODEMPRESA = " & cod_empresa & "", cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
     Function DsRecorrerDescripcion(ByVal codigo_de_busqueda As Long, ByVal cod_empresa As Long) As DataSet
@@ -112,8 +116,11 @@ Public Class TipoCliente
             "FROM TIPOCLIENTE WHERE CODTIPOCLIENTE = " & codigo_de_busqueda & " AND CODEMPRESA = " & cod_empresa & " ", cnn)
         ds = New DataSet
         ' With no match, the first table holds zero rows; Nothing is never returned.
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
     Function CargarComboTipoCliente(ByVal EMPCODIGO As Long) As DataTable
