@@ -321,7 +321,7 @@ Public Class Verificacion
             End Try
             Return 1
         Finally
-            ser.Cerrar(sqlc)
+            ser.Cerrar(cnn)
         End Try
 
     End Function
@@ -333,7 +333,7 @@ Public Class Verificacion
         Try
             sql = ""
 
-            sql = "CREATE VIEW FICHAARTICULO AS " & _
+            sql = "SELECT * INTO #FICHAARTICULO FROM ( " & _
                 " SELECT T.DESCOMPROBANTE AS DESCOMPROBANTE, V.NUMVENTA AS NUMMOVIMIENTO, V.FECHAVENTA AS FECHAMOVIMIENTO, " & _
                 " VD.CODPRODUCTO, VD.CANTIDADVENTA AS CANTIDADMOVIMIENTO, 0 AS TIPOMOVIMIENTO, 'VENTA' AS TIPOMOV " & _
                 " FROM VENTAS V, VENTASDETALLE VD, TIPOCOMPROBANTE T  " & _
@@ -364,14 +364,13 @@ Public Class Verificacion
                 " TRAD.CODPRODUCTO, TRAD.CANTIDADTRANFERENCIA AS CANTIDADMOVIMIENTO, 1 AS TIPOMOVIMIENTO, 'TRANSFER' AS TIPOMOV " & _
                 " FROM TRANFERENCIA TRA, TRANSFERENCIASDETALLE TRAD, TIPOCOMPROBANTE T  " & _
                 " WHERE TRA.SUCURSALDESTINO = " & codigo_sucursal & " AND TRA.CODEMPRESA = " & codigo_empresa & "  AND TRA.CODTRANSFERENCIA = TRAD.CODTRANSFERENCIA  " & _
-                " AND TRA.CODCOMPROBANTE = T.CODCOMPROBANTE  "
+                " AND TRA.CODCOMPROBANTE = T.CODCOMPROBANTE  ) AS FICHAARTICULO "
 
             Dim sql2 As String = " SELECT CONVERT(DATETIME, (CONVERT(VARCHAR(10),FECHAMOVIMIENTO,103))) AS FECHAMOVIMIENTO, RTRIM(NUMMOVIMIENTO) AS NUMMOVIMIENTO,  " & _
                                  " RTRIM(DESCOMPROBANTE) AS COMPROBANTE, CANTIDADMOVIMIENTO AS CANTIDAD, TIPOMOVIMIENTO, TIPOMOV  " & _
-                                 " FROM FICHAARTICULO ORDER BY CONVERT(DATETIME, (CONVERT(VARCHAR(10),FECHAMOVIMIENTO,103)))  " & _
-                                 " IF EXISTS (SELECT TABLE_NAME FROM INFORMATION_SCHEMA.VIEWS  " & _
-                                 " WHERE TABLE_NAME = 'FICHAARTICULO') " & _
-                                 " DROP VIEW FICHAARTICULO "
+                                 " FROM #FICHAARTICULO ORDER BY CONVERT(DATETIME, (CONVERT(VARCHAR(10),FECHAMOVIMIENTO,103)))  " & _
+                                 " IF OBJECT_ID('tempdb..#FICHAARTICULO') IS NOT NULL " & _
+                                 " DROP TABLE #FICHAARTICULO "
 
             cmd = New SqlCommand(sql, cnn2)
             cmd.ExecuteNonQuery()
