@@ -55,7 +55,7 @@ Public Class Verificacion
                   " BEGIN " & _
                   "     DECLARE @HASTA DATETIME, @DESPRODUCTO VARCHAR(25), @HASPRODUCTO VARCHAR(25), " & _
                   "     @DESSUCURSAL VARCHAR(5), @HASSUCURSAL VARCHAR(5), @empre numeric(9) " & _
-                  "     SET @EMPRE  = 1 " & _
+                  "     SET @EMPRE  = " & CodEmpresa & " " & _
                   " SET @HASTA  = GETDATE() " & _
                   " SET @DESPRODUCTO = '               ' " & _
                   " SET @HASPRODUCTO = 'ZZZZZZZZZZZZZZZ' " & _
@@ -71,14 +71,20 @@ Public Class Verificacion
                   " AND CAST(CONVERT(CHAR(10), a.FECHAAJUSTE,103) AS DATETIME) >= CAST(CONVERT(CHAR(10),ISNULL(PS.ULTIMOINVENTARIO,'01/01/2010'), 103) AS DATETIME) AND CAST(CONVERT(CHAR(10), a.fechaajuste,103) AS DATETIME) <= (CAST(@HASTA AS DATETIME))), 0) " & _
                   " -isnull((select sum(AD.CANTIDADAJUSTE) from AJUSTEDETALLE Ad, AJUSTE A where A.TIPOAJUSTE = 0 and A.codempresa = @empre and A.codajuste = Ad.codajuste AND p.codproducto = ad.codproducto AND P.CODPRODUCTO = PS.CODPRODUCTO AND PS.CODSUCURSAL = a.CODSUCURSAL " & _
                   " AND CAST(CONVERT(CHAR(10), a.FECHAAJUSTE,103) AS DATETIME) >= CAST(CONVERT(CHAR(10),ISNULL(PS.ULTIMOINVENTARIO,'01/01/2010'), 103) AS DATETIME) AND CAST(CONVERT(CHAR(10), a.fechaajuste,103) AS DATETIME) <= (CAST(@HASTA AS DATETIME))), 0) " & _
-                  " +isnull((select sum(DD.CANTIDADDEVUELTA) from DEVOLUCIONDETALLE Dd, DEVOLUCION D where D.codempresa = @empre and D.coddevolucion = dd.coddevolucion AND p.codproducto = dd.codproducto AND P.CODPRODUCTO = PS.CODPRODUCTO AND PS.CODSUCURSAL = D.CODSUCURSAL " & _
+                  " +isnull((select sum(DD.CANTIDADDEVUELTA) from DEVOLUCIONDETALLE Dd, DEVOLUCION D where D.estado = 0 AND D.codempresa = @empre and D.coddevolucion = dd.coddevolucion AND p.codproducto = dd.codproducto AND P.CODPRODUCTO = PS.CODPRODUCTO AND PS.CODSUCURSAL = D.CODSUCURSAL " & _
                   " AND CAST(CONVERT(CHAR(10), D.FECHADEVOLUCION,103) AS DATETIME) >= CAST(CONVERT(CHAR(10),ISNULL(PS.ULTIMOINVENTARIO,'01/01/2010'), 103) AS DATETIME) AND CAST(CONVERT(CHAR(10), D.fechadevolucion, 103) AS DATETIME) <= (CAST(@HASTA AS DATETIME))), 0) " & _
                   "  -isnull((select sum(DD.CANTIDADDEVUELTA) from DEVOLUCIONCOMPRADETALLE Dd, DEVOLUCIONCOMPRA D where D.codempresa = @empre and D.coddevolucion = dd.coddevolucion AND p.codproducto = dd.codproducto AND P.CODPRODUCTO = PS.CODPRODUCTO AND PS.CODSUCURSAL = D.CODSUCURSAL " & _
                   " AND CAST(CONVERT(CHAR(10), D.FECHADEVOLUCION,103) AS DATETIME) >= CAST(CONVERT(CHAR(10),ISNULL(PS.ULTIMOINVENTARIO,'01/01/2010'), 103) AS DATETIME) AND CAST(CONVERT(CHAR(10), D.fechadevolucion, 103) AS DATETIME) <= (CAST(@HASTA AS DATETIME))), 0) " & _
-                  "  -isnull((SELECT SUM(TD.CANTIDADTRANFERENCIA) FROM TRANSFERENCIASDETALLE TD, TRANFERENCIA T where T.codempresa = @empre and T.CODTRANSFERENCIA = TD.CODTRANSFERENCIA AND p.codproducto = Td.codproducto AND P.CODPRODUCTO = PS.CODPRODUCTO AND PS.CODSUCURSAL = T.CODSUCURSAL " & _
+                  "  -isnull((SELECT SUM(TD.CANTIDADTRANFERENCIA) FROM TRANSFERENCIASDETALLE TD, TRANFERENCIA T where T.estado = 0 AND T.codempresa = @empre and T.CODTRANSFERENCIA = TD.CODTRANSFERENCIA AND p.codproducto = Td.codproducto AND P.CODPRODUCTO = PS.CODPRODUCTO AND PS.CODSUCURSAL = T.CODSUCURSAL " & _
                   " AND CAST(CONVERT(CHAR(10), T.FECHATRANSFERENCIA,103) AS DATETIME) >= CAST(CONVERT(CHAR(10),ISNULL(PS.ULTIMOINVENTARIO,'01/01/2010'), 103) AS DATETIME) AND CAST(CONVERT(CHAR(10), T.FECHATRANSFERENCIA, 103) AS DATETIME) <= (CAST(@HASTA AS DATETIME))), 0) " & _
-                  " +isnull((SELECT SUM(TD.CANTIDADTRANFERENCIA) FROM TRANSFERENCIASDETALLE TD, TRANFERENCIA T where T.codempresa = @empre and T.CODTRANSFERENCIA = TD.CODTRANSFERENCIA AND p.codproducto = Td.codproducto AND P.CODPRODUCTO = PS.CODPRODUCTO AND PS.CODSUCURSAL = T.SUCURSALDESTINO " & _
-                  " AND CAST(CONVERT(CHAR(10), T.FECHATRANSFERENCIA,103) AS DATETIME) >= CAST(CONVERT(CHAR(10),ISNULL(PS.ULTIMOINVENTARIO,'01/01/2010'), 103) AS DATETIME) AND CAST(CONVERT(CHAR(10), T.FECHATRANSFERENCIA, 103) AS DATETIME) <= (CAST(@HASTA AS DATETIME))), 0)) AS TOTALSALDO, " & _
+                  " +isnull((SELECT SUM(TD.CANTIDADTRANFERENCIA) FROM TRANSFERENCIASDETALLE TD, TRANFERENCIA T where T.estado = 0 AND T.codempresa = @empre and T.CODTRANSFERENCIA = TD.CODTRANSFERENCIA AND p.codproducto = Td.codproducto AND P.CODPRODUCTO = PS.CODPRODUCTO AND PS.CODSUCURSAL = T.SUCURSALDESTINO " & _
+                  " AND CAST(CONVERT(CHAR(10), T.FECHATRANSFERENCIA,103) AS DATETIME) >= CAST(CONVERT(CHAR(10),ISNULL(PS.ULTIMOINVENTARIO,'01/01/2010'), 103) AS DATETIME) AND CAST(CONVERT(CHAR(10), T.FECHATRANSFERENCIA, 103) AS DATETIME) <= (CAST(@HASTA AS DATETIME))), 0) " & _
+                  " -isnull((select sum(VD.CANTIDAD) from ORDENPRODUCCIONDETMPRIMA Vd, ORDENPRODUCCIONCABECERA V where V.codempresa = @empre and V.CODORDENPRODUCCION = Vd.CODORDENPRODUCCION AND p.codproducto = vd.codproducto AND P.CODPRODUCTO = PS.CODPRODUCTO AND PS.CODSUCURSAL = v.CODSUCURSAL " & _
+                  " AND CAST(CONVERT(CHAR(10), v.FECHAOP,103) AS DATETIME) >= CAST(CONVERT(CHAR(10),ISNULL(PS.ULTIMOINVENTARIO,'01/01/2010'),103) AS DATETIME) AND CAST(CONVERT(CHAR(10), v.FECHAOP,103) AS DATETIME) <= (CAST(@HASTA AS DATETIME))), 0) " & _
+                  " -isnull((select sum(DS.CANTIDAD) from DETALLESERVICIO DS, SERVICIOANTELL SA where SA.codempresa = @empre and SA.codSERVICIO = DS.codSERVICIO AND p.codproducto = DS.codproducto AND P.CODPRODUCTO = PS.CODPRODUCTO AND PS.CODSUCURSAL = SA.CODSUCURSAL" & _
+                  " AND CAST(CONVERT(CHAR(10), SA.FECHASERVICIO,103) AS DATETIME) >= CAST(CONVERT(CHAR(10),ISNULL(PS.ULTIMOINVENTARIO,'01/01/2010'), 103) AS DATETIME)AND CAST(CONVERT(CHAR(10), SA.FECHASERVICIO,103) AS DATETIME) <= (CAST(@HASTA AS DATETIME))), 0) " & _
+                  " -isnull((select sum(MA.CANTIDAD) from MATERIALADICIONAL MA, SERVICIOANTELL SA where SA.codempresa = @empre and SA.codSERVICIO = MA.codSERVICIO AND p.codproducto = MA.codproducto AND P.CODPRODUCTO = PS.CODPRODUCTO AND PS.CODSUCURSAL = SA.CODSUCURSAL" & _
+                  " AND CAST(CONVERT(CHAR(10), SA.FECHASERVICIO,103) AS DATETIME) >= CAST(CONVERT(CHAR(10),ISNULL(PS.ULTIMOINVENTARIO,'01/01/2010'), 103) AS DATETIME)AND CAST(CONVERT(CHAR(10), SA.FECHASERVICIO,103) AS DATETIME) <= (CAST(@HASTA AS DATETIME))), 0)) AS TOTALSALDO, " & _
                   " RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " & _
                   " RTRIM(P.CODIGOBARRA) AS CODIGOBARRA, RTRIM(P.DESPRODUCTO) AS DESPRODUCTO, " & _
                   " isnull((select sum(CD.CANTIDADCOMPRA) from COMPRASDETALLE cd, COMPRAS C where C.estado IS NULL AND C.codempresa = @empre and C.codcompra = cd.codcompra AND p.codproducto = cd.codproducto AND P.CODPRODUCTO = PS.CODPRODUCTO AND PS.CODSUCURSAL = C.CODSUCURSAL " & _
@@ -133,12 +139,14 @@ Public Class Verificacion
                   " order by s.numsucursal, p.codigobarra " & _
                   "  FETCH NEXT FROM CURSOR_LOCO INTO @NUMSUCURSAL     END  " & _
                   "     CLOSE CURSOR_LOCO  " & _
-                  "      DEALLOCATE CURSOR_LOCO  END "
+                  "      DEALLOCATE CURSOR_LOCO  END " & _
+                  " COMMIT TRAN "
             cmd.CommandTimeout = 300000
             cmd.Connection = cnn
             cmd.CommandText = sql
-            dr = cmd.ExecuteReader()
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         Catch ex As Exception
+            ser.Cerrar(cnn)
             Throw New Exception(ex.ToString())
         End Try
         Return dr
@@ -246,6 +254,18 @@ Public Class Verificacion
                                        "           AND PS.CODSUCURSAL = SA.CODSUCURSAL " & vbNewLine & _
                                        "           AND CAST(CONVERT(CHAR(10), SA.FECHASERVICIO,103) AS DATETIME) >= CAST(CONVERT(CHAR(10), ISNULL(PS.ULTIMOINVENTARIO,'01/01/2010'), 103) AS DATETIME) " & vbNewLine & _
                                        "           AND CAST(CONVERT(CHAR(10), SA.FECHASERVICIO,103) AS DATETIME) <= (CAST(@HASTA AS DATETIME))), 0) " & vbNewLine & _
+                                       "       - isnull((select sum(VD.CANTIDAD) from ORDENPRODUCCIONCABECERA V, ORDENPRODUCCIONDETMPRIMA Vd " & vbNewLine & _
+                                       "           where V.codempresa = @empre and V.CODORDENPRODUCCION = Vd.CODORDENPRODUCCION " & vbNewLine & _
+                                       "           AND p.codproducto = vd.codproducto AND P.CODPRODUCTO = PS.CODPRODUCTO " & vbNewLine & _
+                                       "           AND PS.CODSUCURSAL = v.CODSUCURSAL " & vbNewLine & _
+                                       "           AND CAST(CONVERT(CHAR(10), v.FECHAOP,103) AS DATETIME) >= CAST(CONVERT(CHAR(10), ISNULL(PS.ULTIMOINVENTARIO,'01/01/2010'),103) AS DATETIME) " & vbNewLine & _
+                                       "           AND CAST(CONVERT(CHAR(10), v.FECHAOP,103) AS DATETIME) <= (CAST(@HASTA AS DATETIME))), 0) " & vbNewLine & _
+                                       "       - isnull((select sum(OTP.TOTAL) from ORDENTALLERPRODUCTO OTP, ORDENTRABAJOTALLER OTT " & vbNewLine & _
+                                       "           where OTT.codempresa = @empre and OTT.CODORDENTALLER = OTP.CODORDENTALLER " & vbNewLine & _
+                                       "           AND p.codproducto = OTP.codproducto AND P.CODPRODUCTO = PS.CODPRODUCTO " & vbNewLine & _
+                                       "           AND PS.CODSUCURSAL = OTT.CODSUCURSALORIGEN " & vbNewLine & _
+                                       "           AND CAST(CONVERT(CHAR(10), OTT.FECHAENTRADA,103) AS DATETIME) >= CAST(CONVERT(CHAR(10),ISNULL(PS.ULTIMOINVENTARIO,'01/01/2010'), 103) AS DATETIME) " & vbNewLine & _
+                                       "           AND CAST(CONVERT(CHAR(10), OTT.FECHAENTRADA,103) AS DATETIME) <= (CAST(@HASTA AS DATETIME))), 0) " & vbNewLine & _
                                        "       FROM SUCURSAL S, PRODUCTOS P, PRODUCTOSUCURSAL PS  " & vbNewLine & _
                                        "       WHERE S.CODSUCURSAL = PS.CODSUCURSAL AND  P.CODPRODUCTO = PS.CODPRODUCTO AND  " & vbNewLine & _
                                        "       S.NUMSUCURSAL BETWEEN @DESSUCURSAL AND @HASSUCURSAL " & vbNewLine & _
