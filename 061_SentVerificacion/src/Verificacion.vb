@@ -229,7 +229,7 @@ Public Class Verificacion
 
         Try
             sql = ""
-            sql = "CREATE VIEW FICHAARTICULO AS " &
+            sql = "SELECT * INTO #FICHAARTICULO FROM ( " &
                   " SELECT T.DESCOMPROBANTE AS DESCOMPROBANTE, V.NUMVENTA AS NUMMOVIMIENTO, V.FECHAVENTA AS FECHAMOVIMIENTO, " &
                   " VD.CODPRODUCTO, VD.CANTIDADVENTA AS CANTIDADMOVIMIENTO, 0 AS TIPOMOVIMIENTO, 'VENTA' AS TIPOMOV " &
                   " FROM VENTAS V, VENTASDETALLE VD, TIPOCOMPROBANTE T  " &
@@ -263,22 +263,23 @@ Public Class Verificacion
                   " TRAD.CODPRODUCTO, TRAD.CANTIDADTRANFERENCIA AS CANTIDADMOVIMIENTO, 1 AS TIPOMOVIMIENTO, 'TRANSFER' AS TIPOMOV " &
                   " FROM TRANFERENCIA TRA, TRANSFERENCIASDETALLE TRAD, TIPOCOMPROBANTE T  " &
                   " WHERE TRA.SUCURSALDESTINO = " & codigo_sucursal & " AND TRA.CODEMPRESA = " & codigo_empresa & " " &
-                  " AND TRA.CODTRANSFERENCIA = TRAD.CODTRANSFERENCIA   AND TRA.CODCOMPROBANTE = T.CODCOMPROBANTE  "
+                  " AND TRA.CODTRANSFERENCIA = TRAD.CODTRANSFERENCIA   AND TRA.CODCOMPROBANTE = T.CODCOMPROBANTE  ) AS M "
 
             Dim sql2 As String = " SELECT CONVERT(DATETIME, (CONVERT(VARCHAR(10),FECHAMOVIMIENTO,103))) AS FECHAMOVIMIENTO, RTRIM(NUMMOVIMIENTO) AS NUMMOVIMIENTO, " &
                                  "  RTRIM(DESCOMPROBANTE) AS COMPROBANTE, CANTIDADMOVIMIENTO AS CANTIDAD, TIPOMOVIMIENTO, TIPOMOV  " &
-                                 " FROM FICHAARTICULO ORDER BY CONVERT(DATETIME, (CONVERT(VARCHAR(10),FECHAMOVIMIENTO,103))) " &
-                                 "  IF EXISTS (SELECT TABLE_NAME FROM INFORMATION_SCHEMA.VIEWS " &
-                                 "  WHERE TABLE_NAME = 'FICHAARTICULO') " &
-                                 "  DROP VIEW FICHAARTICULO "
+                                 " FROM #FICHAARTICULO ORDER BY CONVERT(DATETIME, (CONVERT(VARCHAR(10),FECHAMOVIMIENTO,103))) " &
+                                 "  IF OBJECT_ID('tempdb..#FICHAARTICULO') " &
+                                 "  IS NOT NULL " &
+                                 "  DROP TABLE #FICHAARTICULO "
             cmd = New SqlCommand(sql, cnn2)
             cmd.ExecuteNonQuery()
             cmd = New SqlCommand(sql2, cnn2)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             Return dr
-        Finally
+        Catch ex As Exception
             cnn2.Close()
+            Throw
 
         End Try
 
