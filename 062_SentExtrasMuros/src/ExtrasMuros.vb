@@ -283,7 +283,7 @@ Public Class ExtrasMuros
         cmd.Connection = sqlc
         cmd.Transaction = myTrans
 
-        If CodMedico = 0 Then codcli = "null" Else codcli = "NULL"
+        If CodMedico = 0 Then codcli = "null" Else codcli = CStr(CodMedico)
         If Turno = "" Then Turno = "NULL"
         Try
             'Iniciamos nuestro trançando
@@ -339,7 +339,7 @@ Public Class ExtrasMuros
 
             For i As Integer = 0 To detalles.Rows.Count - 1
 
-                CodigoCliente = funcion.Descripcion_Tabla("CODCLIENTE", "CLIENTES", "NUMCLIENTE", detalles.Rows(i).Item("NumCedula"), Codigo_Empresa)
+                CodigoCliente = funcion.Descripcion_Tabla("CODCLIENTE", "CLIENTES", "NUMCEDULA", detalles.Rows(i).Item("NumCedula"), Codigo_Empresa)
 
                 If CodigoCliente = "0" Then CodigoCliente = "null"
 
@@ -353,7 +353,7 @@ Public Class ExtrasMuros
                 Dim NumCentro, NumCentro1, CodCiu As String
                 Dim ingreso1 As String = ""
 
-                If detalles.Rows(i).Item("FecNac") = "" Or IsDBNull(detalles.Rows(i).Item("FecNac")) Then
+                If IsDBNull(detalles.Rows(i).Item("FecNac")) OrElse detalles.Rows(i).Item("FecNac") = "" Then
                     FecNac = "NULL"
                 Else
                     FecNac = "'" & detalles.Rows(i).Item("FecNac") & "'"
@@ -599,24 +599,24 @@ Public Class ExtrasMuros
                     RefOptico = "" & detalles.Rows(i).Item("REFRACCION") & ""
                 End If
                 ''''''''fin nuevo control
-                If detalles.Rows(i).Item("HIPERTENSION") = "" Or IsDBNull(detalles.Rows(i).Item("HIPERTENSION")) Then
+                If IsDBNull(detalles.Rows(i).Item("HIPERTENSION")) OrElse detalles.Rows(i).Item("HIPERTENSION") = "" Then
                     Hipertension = "NULL"
                 Else
                     Hipertension = "" & detalles.Rows(i).Item("HIPERTENSION") & ""
                 End If
-                If detalles.Rows(i).Item("DIABETES") = "" Or IsDBNull(detalles.Rows(i).Item("DIABETES")) Then
+                If IsDBNull(detalles.Rows(i).Item("DIABETES")) OrElse detalles.Rows(i).Item("DIABETES") = "" Then
                     Diabetes = "NULL"
                 Else
                     Diabetes = "" & detalles.Rows(i).Item("DIABETES") & ""
                 End If
 
-                If detalles.Rows(i).Item("ATENCION") = "" Or IsDBNull(detalles.Rows(i).Item("ATENCION")) Then
+                If IsDBNull(detalles.Rows(i).Item("ATENCION")) OrElse detalles.Rows(i).Item("ATENCION") = "" Then
                     Atencion = "NULL"
                 Else
                     Atencion = "" & detalles.Rows(i).Item("ATENCION") & ""
                 End If
 
-                NumCentro1 = detalles.Rows(i).Item("CODESPECIALISTA")
+                NumCentro1 = "" & detalles.Rows(i).Item("CODESPECIALISTA")
                 If IsDBNull(detalles.Rows(i).Item("CODESPECIALISTA")) Then
                     NumCentro1 = "NULL"
                 ElseIf NumCentro1 = "0" Then
@@ -661,12 +661,12 @@ Public Class ExtrasMuros
                     CodOrCatarata1 = "" & detalles.Rows(i).Item("CODPROCEDIMIENTOEXTRAMURO1") & ""
                 End If
 
-                If detalles.Rows(i).Item("INGRESO") = "S" Then
+                If UCase("" & detalles.Rows(i).Item("INGRESO")) = "S" Then
                     ingreso1 = "s"
-                ElseIf detalles.Rows(i).Item("INGRESO") = "R" Then
+                ElseIf UCase("" & detalles.Rows(i).Item("INGRESO")) = "R" Then
                     ingreso1 = "R"
                 End If
-                If detalles.Rows(i).Item("CONTROL") = "" Or IsDBNull(detalles.Rows(i).Item("CONTROL")) Then
+                If IsDBNull(detalles.Rows(i).Item("CONTROL")) OrElse detalles.Rows(i).Item("CONTROL") = "" Then
                     Control = "NULL"
                 Else
                     Control = "'" & detalles.Rows(i).Item("CONTROL") & "'"
@@ -708,8 +708,8 @@ Public Class ExtrasMuros
                 cmd.Parameters.AddWithValue("@NUMTELEFONO", "" & detalles.Rows(i).Item("Telef"))
                 cmd.Parameters.AddWithValue("@CONTROL", If(Control = "NULL", CObj(DBNull.Value), "" & detalles.Rows(i).Item("CONTROL")))
                 cmd.Parameters.AddWithValue("@PLANQUIRURGICO", "" & detalles.Rows(i).Item("PLANQUIRURGICO"))
-                cmd.Parameters.AddWithValue("@FICHANUMERO", Plan)
-                cmd.Parameters.AddWithValue("@REFRACCION", RefOptico)
+                cmd.Parameters.AddWithValue("@FICHANUMERO", If(IsDBNull(detalles.Rows(i).Item("FICHANUMERO")), CObj(DBNull.Value), Plan))
+                cmd.Parameters.AddWithValue("@REFRACCION", If(IsDBNull(detalles.Rows(i).Item("REFRACCION")), CObj(DBNull.Value), RefOptico))
                 cmd.Parameters.AddWithValue("@HIPERTENSION", Hipertension)
                 cmd.Parameters.AddWithValue("@DIABETES", Diabetes)
                 cmd.Parameters.AddWithValue("@INGRESO", ingreso1)
@@ -819,7 +819,7 @@ Public Class ExtrasMuros
                 Dim ingreso1 As String = ""
 
 
-                If detalles.Rows(i).Item("FecNac") = "" Or IsDBNull(detalles.Rows(i).Item("FecNac")) Then
+                If IsDBNull(detalles.Rows(i).Item("FecNac")) OrElse detalles.Rows(i).Item("FecNac") = "" Then
                     FecNac = "NULL"
                 Else
                     FecNac = "'" & detalles.Rows(i).Item("FecNac") & "'"
@@ -1068,24 +1068,24 @@ Public Class ExtrasMuros
                     RefOptico = "" & detalles.Rows(i).Item("REFRACCION") & ""
                 End If
                 ''''''''fin nuevo control
-                If detalles.Rows(i).Item("HIPERTENSION") = "" Or IsDBNull(detalles.Rows(i).Item("HIPERTENSION")) Then
+                If IsDBNull(detalles.Rows(i).Item("HIPERTENSION")) OrElse detalles.Rows(i).Item("HIPERTENSION") = "" Then
                     Hipertension = "NULL"
                 Else
                     Hipertension = "" & detalles.Rows(i).Item("HIPERTENSION") & ""
                 End If
-                If detalles.Rows(i).Item("DIABETES") = "" Or IsDBNull(detalles.Rows(i).Item("DIABETES")) Then
+                If IsDBNull(detalles.Rows(i).Item("DIABETES")) OrElse detalles.Rows(i).Item("DIABETES") = "" Then
                     Diabetes = "NULL"
                 Else
                     Diabetes = "" & detalles.Rows(i).Item("DIABETES") & ""
                 End If
 
-                If detalles.Rows(i).Item("ATENCION") = "" Or IsDBNull(detalles.Rows(i).Item("ATENCION")) Then
+                If IsDBNull(detalles.Rows(i).Item("ATENCION")) OrElse detalles.Rows(i).Item("ATENCION") = "" Then
                     Atencion = "NULL"
                 Else
                     Atencion = "" & detalles.Rows(i).Item("ATENCION") & ""
                 End If
 
-                NumCentro1 = detalles.Rows(i).Item("CODESPECIALISTA")
+                NumCentro1 = "" & detalles.Rows(i).Item("CODESPECIALISTA")
                 If IsDBNull(detalles.Rows(i).Item("CODESPECIALISTA")) Then
                     NumCentro1 = "NULL"
                 ElseIf NumCentro1 = "0" Then
@@ -1131,12 +1131,12 @@ Public Class ExtrasMuros
                     CodOrCatarata1 = "" & detalles.Rows(i).Item("CODPROCEDIMIENTOEXTRAMURO1") & ""
                 End If
 
-                If detalles.Rows(i).Item("INGRESO") = "S" Then
+                If UCase("" & detalles.Rows(i).Item("INGRESO")) = "S" Then
                     ingreso1 = "s"
-                ElseIf detalles.Rows(i).Item("INGRESO") = "R" Then
+                ElseIf UCase("" & detalles.Rows(i).Item("INGRESO")) = "R" Then
                     ingreso1 = "R"
                 End If
-                If detalles.Rows(i).Item("CONTROL") = "" Or IsDBNull(detalles.Rows(i).Item("CONTROL")) Then
+                If IsDBNull(detalles.Rows(i).Item("CONTROL")) OrElse detalles.Rows(i).Item("CONTROL") = "" Then
                     Control = "NULL"
                 Else
                     Control = "'" & detalles.Rows(i).Item("CONTROL") & "'"
@@ -1178,8 +1178,8 @@ Public Class ExtrasMuros
                 cmd.Parameters.AddWithValue("@NUMTELEFONO", "" & detalles.Rows(i).Item("Telef"))
                 cmd.Parameters.AddWithValue("@CONTROL", If(Control = "NULL", CObj(DBNull.Value), "" & detalles.Rows(i).Item("CONTROL")))
                 cmd.Parameters.AddWithValue("@PLANQUIRURGICO", "" & detalles.Rows(i).Item("PLANQUIRURGICO"))
-                cmd.Parameters.AddWithValue("@FICHANUMERO", Plan)
-                cmd.Parameters.AddWithValue("@REFRACCION", RefOptico)
+                cmd.Parameters.AddWithValue("@FICHANUMERO", If(IsDBNull(detalles.Rows(i).Item("FICHANUMERO")), CObj(DBNull.Value), Plan))
+                cmd.Parameters.AddWithValue("@REFRACCION", If(IsDBNull(detalles.Rows(i).Item("REFRACCION")), CObj(DBNull.Value), RefOptico))
                 cmd.Parameters.AddWithValue("@HIPERTENSION", Hipertension)
                 cmd.Parameters.AddWithValue("@DIABETES", Diabetes)
                 cmd.Parameters.AddWithValue("@INGRESO", ingreso1)
