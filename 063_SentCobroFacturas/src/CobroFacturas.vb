@@ -55,11 +55,16 @@ Public Class CobroFacturas
         Dim Fila As DataRow
 
         ' This value keys the receipt header and every child row written below.
-        codIngreso = max.MaximoMas1("CODINGRESO", "CAJAINGRESOS", cnn)
+        Try
+            codIngreso = max.MaximoMas1("CODINGRESO", "CAJAINGRESOS", cnn)
 
 
-        ' The name given here must match the one passed to Rollback in the Catch.
-        myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarIngreso")
+            ' The name given here must match the one passed to Rollback in the Catch.
+            myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarIngreso")
+        Catch
+            ser.Cerrar(cnn)
+            Throw
+        End Try
 
         cmd.Connection = cnn
         ' Every statement on a connection with a pending transaction must carry that transaction,
@@ -402,7 +407,12 @@ Public Class CobroFacturas
         cnn = New SqlConnection
         cnn = ser.Abrir
 
-        myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "EliminarIngreso")
+        Try
+            myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "EliminarIngreso")
+        Catch
+            ser.Cerrar(cnn)
+            Throw
+        End Try
 
         cmd.Connection = cnn
         cmd.Transaction = myTrans
@@ -488,12 +498,14 @@ Public Class CobroFacturas
             & "FROM CAJAINGRESOS " _
             & "WHERE CODEMPRESA = " & codEmpresa & " AND NUMCAJA = " & numcaja & "  AND TIPOINGRESO = 0"
 
-        da = New SqlDataAdapter(sql, cnn)
-        ds = New DataSet
-        da.Fill(ds)
-
-        'cerrar conexion
-        ser.Cerrar(cnn)
+        Try
+            da = New SqlDataAdapter(sql, cnn)
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            'cerrar conexion
+            ser.Cerrar(cnn)
+        End Try
 
         Return ds
     End Function
@@ -535,8 +547,8 @@ Public Class CobroFacturas
     End Function
 
     ''' <summary>
-    ''' Returns an open reader. Its connection is not closed here, so the caller must close the
-    ''' reader and its connection. On an exception the message is shown and the result is Nothing.
+    ''' Returns an open reader. Closing the reader also closes its connection, so the caller must
+    ''' close the reader. On an exception the message is shown and the result is Nothing.
     ''' </summary>
     Public Function DsRecorrerFacturasCobradas(ByVal CodigoIngreso As Long) As SqlDataReader
 
@@ -573,11 +585,12 @@ Public Class CobroFacturas
 
             cmd.Connection = cnn
             cmd.CommandText = sql
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
 
         Catch ex As Exception
 
+            ser.Cerrar(cnn)
             MsgBox(ex.ToString())
 
         Finally
@@ -881,9 +894,10 @@ Public Class CobroFacturas
 
             cmd.Connection = cnn
             cmd.CommandText = sql
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch ex As Exception
+            ser.Cerrar(cnn)
             MsgBox(ex.ToString())
         Finally
         End Try
