@@ -60,14 +60,22 @@ Public Class ImprimirPredefinido
     End Function
 
     Sub Imprimir()
+        If Not (aImprimir Is Nothing) Then
+            aImprimir.Close()
+            aImprimir = Nothing
+        End If
         Try
             vReporte.ExportOptions.ExportDestinationType = CrystalDecisions.[Shared].ExportDestinationType.NoDestination
             vReporte.ExportOptions.ExportFormatType = CrystalDecisions.[Shared].ExportFormatType.CharacterSeparatedValues
-            vReporte.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.TabSeperatedText, "C:\HOLA.xls")
+            Try
+                vReporte.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.TabSeperatedText, "C:\HOLA.xls")
+            Catch mierrorDisco As Exception
+                System.Diagnostics.Debug.WriteLine(mierrorDisco.ToString)
+            End Try
             ' Encoding.Default is the fallback; a byte-order mark in the export overrides it.
             aImprimir = (New System.IO.StreamReader(vReporte.ExportToStream(CrystalDecisions.[Shared].ExportFormatType.CharacterSeparatedValues), System.Text.Encoding.Default, True))
         Catch mierror As Exception
-            ' On failure the error is only shown, and the reader keeps its earlier value.
+            ' On failure the error is shown and no reader is left to print.
             MsgBox(mierror.ToString)
         End Try
     End Sub
@@ -76,6 +84,10 @@ Public Class ImprimirPredefinido
         ' Paper and margins are applied again on every page.
         ev.PageSettings.PaperSize = CrearPapel()
         ev.PageSettings.Margins = Me.vMargen
+        If aImprimir Is Nothing Then
+            ev.HasMorePages = False
+            Exit Sub
+        End If
         Dim linea As String
         Dim lineasPorPag As [Single] = 0
         Dim xPos, margenSup As Single
@@ -85,6 +97,7 @@ Public Class ImprimirPredefinido
         margenSup = ev.MarginBounds.Top
         linea = Nothing
         fuente = New Font("Draft 20cpi", 10)
+        Dim formato As New StringFormat()
         lineasPorPag = ev.MarginBounds.Height / fuente.GetHeight(ev.Graphics)
         While cuenta < lineasPorPag
             linea = aImprimir.ReadLine()
@@ -93,12 +106,14 @@ Public Class ImprimirPredefinido
             End If
             ' Example: top 10, line height 16, fourth line (cuenta 3) lands at 58.
             yPos = margenSup + (cuenta * fuente.GetHeight(ev.Graphics))
-            ev.Graphics.DrawString(linea, fuente, Brushes.Black, xPos, yPos, New StringFormat())
+            ev.Graphics.DrawString(linea, fuente, Brushes.Black, xPos, yPos, formato)
             cuenta += 1
         End While
-        ' A null line means the stream ran out and printing stops. A full page leaves the last
-        ' line read non-null, so another page is requested.
-        If Not (linea Is Nothing) Then
+        formato.Dispose()
+        fuente.Dispose()
+        ' A null line means the stream ran out and printing stops. A full page with text still
+        ' left in the stream requests another page.
+        If Not (linea Is Nothing) AndAlso aImprimir.Peek() >= 0 Then
             ev.HasMorePages = True
         Else
             ev.HasMorePages = False
