@@ -89,8 +89,8 @@ Public Class DetPc
             cmd = New SqlCommand(sql, cnn)
             cmd.Parameters.AddWithValue("@IP", If(Codigo_Ip, ""))
             dr = cmd.ExecuteReader
-            ' Any error while reading is swallowed. The function then ends without a Return and
-            ' gives False, the default Boolean.
+            ' Any error while reading is passed on to the caller after the reader and connection
+            ' are closed.
             Try
                 dr.Read()
                 If dr("Existe") = "True" Then
@@ -99,13 +99,13 @@ Public Class DetPc
                     Return False
                 End If
             Catch ex As Exception
-
+                Throw
             Finally
                 dr.Close()
                 cnn.Close()
             End Try
         Finally
-
+            cnn.Close()
         End Try
 
 
@@ -234,7 +234,7 @@ Public Class DetPc
         Try
             cmd = New SqlCommand(sql, cnn)
             cmd.Parameters.AddWithValue("@IP", If(Codigo_Ip, ""))
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(System.Data.CommandBehavior.CloseConnection)
             Return dr
         Finally
 
@@ -331,7 +331,7 @@ Public Class DetPc
                 cnn.Close()
             End Try
         Finally
-
+            cnn.Close()
         End Try
     End Function
     Public Function ActivoDetPc_sincomprobante(ByVal Codigo_Ip As String, ByVal Codigo_Sucursal As Long, ByVal Codigo_Empresa As Long) As Boolean
@@ -359,7 +359,7 @@ Public Class DetPc
                 cnn.Close()
             End Try
         Finally
-
+            cnn.Close()
         End Try
 
 
@@ -439,7 +439,7 @@ Public Class DetPc
                 cnn.Close()
             End Try
         Finally
-
+            cnn.Close()
         End Try
     End Function
     ''' <summary>
@@ -467,8 +467,7 @@ Public Class DetPc
     End Function
 
     ''' <summary>
-    ''' The reader is returned while its connection is still open. Only the caller can close it.
-    ''' Because cnn is a field, another call on this instance replaces the stored connection.
+    ''' The reader is returned open; closing it also closes its connection.
     ''' </summary>
     Public Function UltimoNumero(ByVal Codigo_comprobante As Long, ByVal Codigo_Ip As String, ByVal Codigo_empresa As Long, ByVal Codigo_Sucursal As Long) As SqlDataReader
         ser = New BD.ABD
@@ -480,7 +479,7 @@ Public Class DetPc
         Try
             cmd = New SqlCommand(sql, cnn)
             cmd.Parameters.AddWithValue("@IP", If(Codigo_Ip, ""))
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(System.Data.CommandBehavior.CloseConnection)
             Return dr
         Finally
 
