@@ -78,11 +78,11 @@ Public Class VentasOrdenes
                 "SET @CODIGO = (SELECT ISNULL(MAX(CODVENTA), 0) + 1 FROM VENTAS) " & vbCrLf &
                 "SET @NUMSUCURSAL = @pNumSucursal" & vbCrLf &
                 "SET @CONDICION = 10 " & vbCrLf &
-                "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D " & vbCrLf &
+                "SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D " & vbCrLf &
                 "WHERE D.CODEMPRESA = " & codEmpresa & " " & vbCrLf &
                 "AND D.CODSUCURSAL = " & codSucursal & " " & vbCrLf &
                 "AND D.IP = @pIp " & vbCrLf &
-                "AND D.CODCOMPROBANTE = " & codComprobante & ") " & vbCrLf &
+                "AND D.CODCOMPROBANTE = " & codComprobante & "), 1) " & vbCrLf &
                 "WHILE @CONDICION = 10 " & vbCrLf &
                 "	BEGIN " & vbCrLf &
                 "       SET @NUMEROCOMPROBANTE1 = '001' + @pIp + REPLICATE('0', 7 - LEN(@NUMORDEN)) + RTRIM(@NUMORDEN) " & vbCrLf &
@@ -470,6 +470,7 @@ Public Class VentasOrdenes
             da = New SqlDataAdapter(cmd)
             da.Fill(dtCodigo)
         Catch ex As Exception
+            MsgBox(ex.ToString)
 
         Finally
             ser.Cerrar(sqlc)
@@ -505,6 +506,7 @@ Public Class VentasOrdenes
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
+            MsgBox(ex.ToString)
 
         Finally
             ser.Cerrar(sqlc)
@@ -719,6 +721,7 @@ Public Class VentasOrdenes
             da = New SqlDataAdapter(cmd)
             da.Fill(dtProducto)
         Catch ex As Exception
+            MsgBox(ex.ToString)
 
         Finally
             ser.Cerrar(sqlc)
@@ -918,7 +921,7 @@ Public Class VentasOrdenes
         Catch exc As Exception
             Return 0
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
     End Function
@@ -946,8 +949,8 @@ Public Class VentasOrdenes
               " ORDER BY CONVERT(DATETIME,EX.FECHAEXPEDICION,103) " &
               " "
         Try
-            cmd.CommandTimeout = 500000
             cmd = New SqlCommand(sql, cnn)
+            cmd.CommandTimeout = 500000
             cmd.Parameters.AddWithValue("@pCodCliente", If(Codigo_Busqueda, ""))
             cmd.Parameters.AddWithValue("@pCodEmpresa", If(CodEmpresa, ""))
             da = New SqlDataAdapter(cmd)
