@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports System.Globalization
 
 Partial Public Class Ventas
 
@@ -51,7 +52,7 @@ Partial Public Class Ventas
             & "@NROTIMBRADO AS CHAR(3), " & vbCrLf _
             & "@TIMBRADO AS VARCHAR(18) " & vbCrLf _
             & "SET @NUMSUCURSAL = @NUMSUCURSALPERTENECE" & vbCrLf _
-            & "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS) " _
+            & "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)) " _
             & "SET @CONDICION = 10 " & vbCrLf _
             & "SET @NROTIMBRADO = @PUNTOEXPEDICION " & vbCrLf _
             & "SET @TIMBRADO = (SELECT NROTIMBRADO FROM DETPC WHERE CODSUCURSAL = " & codSucursal & " AND CODEMPRESA = " & codEmpresa & "AND CODCOMPROBANTE = " & codComprobante & " AND IP = " & codigo_ip & ") " & vbCrLf _
@@ -82,7 +83,7 @@ Partial Public Class Ventas
             & "                    IMPUTAIVA," & vbTab & "IMPUTAIRE," & vbTab & "IMPUTAIRP_RSP," & vbTab & "NOIMPUTA, WHATSAPP)" & vbCrLf _
             & " VALUES (@CODVENTA, 1, " & codUsuario & ", " & codEmpresa & ", " & codSucursal & ", " & codCliente & ", " & codComprobante & ", /*@NUMEROCOMPROBANTE1*/@NUMVENTA, @NUMORDEN, '" & fechaVenta & "', " & porcendescuento & ", " & codvendedor & ", " & tipoVenta & ", 1, 1, @MODALIDAD, "
             If _exento = 0 Then
-                sql = sql & "0, " & _importe - _iva & ", " & _iva & ", " & total_descuento & ", " & estado & ", GETDATE(), " & tipoprecio & ", @DIRENVIO, " & comisionprofesional & ", " & codClienteprofesional & ", NULL, " & codcondicion & ", " & codlista & ", NULL, " & promedioComision & ", " & codPedido & ", " & entregado & ", " & cuotas & ", @BOLETA, /*@TIMBRADO*/" & TimbradoVenta & ", @HORARIO, @LLAMAR, @LLAMARDESDE, @LLAMARHASTA, @COBRARDESDE, @COBRARHASTA, " & SucCob & ", " & codCobrador & "," & IVA_VENTAS & ", " & IRE_VENTAS & ", " & IRP_RSP_VENTAS & ", " & NOIMPUTA_VENTAS & ", @WHATSAPP) " & vbCrLf _
+                sql = sql & "0, " & (Decimal.Parse(_importe, CultureInfo.InvariantCulture) - Decimal.Parse(_iva, CultureInfo.InvariantCulture)).ToString(CultureInfo.InvariantCulture) & ", " & _iva & ", " & total_descuento & ", " & estado & ", GETDATE(), " & tipoprecio & ", @DIRENVIO, " & comisionprofesional & ", " & codClienteprofesional & ", NULL, " & codcondicion & ", " & codlista & ", NULL, " & promedioComision & ", " & codPedido & ", " & entregado & ", " & cuotas & ", @BOLETA, /*@TIMBRADO*/" & TimbradoVenta & ", @HORARIO, @LLAMAR, @LLAMARDESDE, @LLAMARHASTA, @COBRARDESDE, @COBRARHASTA, " & SucCob & ", " & codCobrador & "," & IVA_VENTAS & ", " & IRE_VENTAS & ", " & IRP_RSP_VENTAS & ", " & NOIMPUTA_VENTAS & ", @WHATSAPP) " & vbCrLf _
             & "SELECT @CODVENTA AS CODIGO, /*@NUMEROCOMPROBANTE*/@NUMVENTA AS NUMERO "
             Else
                 sql = sql & _importe & ", 0, 0, " & total_descuento & ", " & estado & ", GETDATE(), " & tipoprecio & ", @DIRENVIO, " & comisionprofesional & ", " & codClienteprofesional & ", NULL, " & codcondicion & ", " & codlista & ", NULL, " & promedioComision & ", " & codPedido & ", " & entregado & ", " & cuotas & ", @BOLETA, /*@TIMBRADO*/" & TimbradoVenta & ", @HORARIO, @LLAMAR, @LLAMARDESDE, @LLAMARHASTA, @COBRARDESDE, @COBRARHASTA, " & SucCob & ", " & codCobrador & "," & IVA_VENTAS & ", " & IRE_VENTAS & ", " & IRP_RSP_VENTAS & ", " & NOIMPUTA_VENTAS & ", @WHATSAPP) " & vbCrLf _
@@ -344,6 +345,9 @@ Partial Public Class Ventas
                 Finally
                     dr.Close()
                 End Try
+                If detalles.Rows(i).Item("CODPRODUCTO") = 7 Or detalles.Rows(i).Item("CODPRODUCTO") = 8 Or detalles.Rows(i).Item("CODPRODUCTO") = 9 Then
+                    Continue For
+                End If
                 cant = detalles.Rows(i).Item("cantidad")
                 If (cant > exist) And (stocknegativo = "0") Then
                     CodigoVenta = 0
@@ -369,8 +373,6 @@ Partial Public Class Ventas
             Dim iMonto As String
             If estado = 0 And Val(ModPago) = 1 Then            'Ingresar los detalles en factura a cobrar si es Crédito
                 iMonto = _importe
-                iMonto = iMonto.Replace(".", "")
-                iMonto = iMonto.Replace(",", ".")
                 sql = ""
                 sql = "INSERT INTO FACTURACOBRAR(CODVENTA, CODNUMEROCUOTA, CODUSUARIO, CODEMPRESA, FECHAVCTO, IMPORTECUOTA, SALDOCUOTA, FECGRA) " _
                         & "VALUES (" & CodigoVenta & ", " _
