@@ -280,12 +280,16 @@ Public Class ProduccionPollo
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDetalle)
             If dtDetalle.Rows.Count > 0 Then
-                Dim codSucursalDestino As Long = funcion.Validar_Tabla("SUCURSALDESTINO", "TRANFERENCIA", "CODTRANSFERENCIA", dtDetalle.Rows(0).Item("CODTRANSFERENCIA"), codEmpresa)
-                If Not ActualizarTransferencias(codSucursalDestino, dtDetalle) Then
-                    myTrans.Rollback("EliminarProduccion")
-                    Call ser.Cerrar(sqlc)
-                    Return False
-                End If
+                For i As Integer = 0 To dtDetalle.Rows.Count - 1
+                    Dim dtFila As DataTable = dtDetalle.Clone()
+                    dtFila.ImportRow(dtDetalle.Rows(i))
+                    Dim codSucursalDestino As Long = funcion.Validar_Tabla("SUCURSALDESTINO", "TRANFERENCIA", "CODTRANSFERENCIA", dtDetalle.Rows(i).Item("CODTRANSFERENCIA"), codEmpresa)
+                    If Not ActualizarTransferencias(codSucursalDestino, dtFila) Then
+                        myTrans.Rollback("EliminarProduccion")
+                        Call ser.Cerrar(sqlc)
+                        Return False
+                    End If
+                Next
             End If
 
             'elimino todo el detalle de la produccion
