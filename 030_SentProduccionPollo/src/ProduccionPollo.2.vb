@@ -936,6 +936,7 @@ Public Class ProduccionPollo
             Next r
             Return True
         Catch ex As Exception
+            MsgBox(ex.ToString())
             Return False
         Finally
         End Try
@@ -970,6 +971,7 @@ Public Class ProduccionPollo
             Next r
             Return True
         Catch ex As Exception
+            MsgBox(ex.ToString())
             Return False
         Finally
         End Try
@@ -1017,6 +1019,7 @@ Public Class ProduccionPollo
             Next r
             Return True
         Catch ex As Exception
+            MsgBox(ex.ToString())
             Return False
         Finally
         End Try
