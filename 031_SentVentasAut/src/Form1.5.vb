@@ -337,11 +337,11 @@ Partial Public Class Form1
                 fecFinGarantia = "" & dtVentaGarantia.Rows(f).Item("FECFINGARANTIA")
 
                 ' An empty date cell is stored as DBNull rather than as an empty string.
-                If dtVentaGarantia.Rows(f).Item("FECINIGARANTIA") = "" Then
+                If fechaInicio = "" Then
                     fechaInicio = Nothing
                 End If
 
-                If dtVentaGarantia.Rows(f).Item("FECFINGARANTIA") = "" Then
+                If fecFinGarantia = "" Then
                     fecFinGarantia = Nothing
                 End If
 
