@@ -14,8 +14,8 @@ Partial Public Class Form1
     ''' <summary>
     ''' tipo 0 reads a sale from VENTAS; any other value reads a quote from PRESUPUESTOVENTAS,
     ''' taking codigo_venta as the quote code. Returns an open reader on the connection held in cnn,
-    ''' and the caller must close both. On any error the message is shown and Nothing is returned,
-    ''' so callers must test for it.
+    ''' and the caller must close both. On any error the message is shown, the connection is closed
+    ''' and the error is passed on.
     ''' </summary>
     Public Function drDetalleRemisiones18(ByVal codigo_venta As Long, ByVal tipo As Long) As SqlDataReader
         ser = New ABD
@@ -64,6 +64,8 @@ Partial Public Class Form1
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
+            Throw
         Finally
 
         End Try
@@ -112,6 +114,8 @@ Partial Public Class Form1
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
+            Throw
         Finally
 
         End Try
@@ -152,6 +156,8 @@ Partial Public Class Form1
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
+            Throw
         Finally
 
         End Try
