@@ -126,8 +126,11 @@ Partial Public Class Form1
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
 
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
@@ -249,8 +252,11 @@ Partial Public Class Form1
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
 
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
