@@ -25,9 +25,10 @@ Partial Public Class Cobranzas
         Dim tx As SqlTransaction = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "GeneraCobro")
         cmd.Connection = cnn
         cmd.Transaction = tx
-        ' The receipt number is the current maximum plus one. If that result is zero it is raised
-        ' to 1.
-        CodCobranza = sentfuncion.Maximo("CODCOBRANZA", "COBRANZAS") + 1
+        ' The receipt number is the current maximum plus one, read inside the transaction with the
+        ' range held until commit. If that result is zero it is raised to 1.
+        cmd.CommandText = "SELECT ISNULL(MAX(CODCOBRANZA),0) FROM COBRANZAS WITH (UPDLOCK, HOLDLOCK)"
+        CodCobranza = CLng(cmd.ExecuteScalar()) + 1
         If CodCobranza = 0 Then CodCobranza = 1
         Try
             Dim importeEntregado, entregado, TotalImporte, importe_recibo, ImporteMonedaPrincipalFactura, ImporteMonedaPrincipalEntregado, vuelto_MR, Total_MR As Decimal
