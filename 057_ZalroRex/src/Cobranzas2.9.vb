@@ -324,7 +324,7 @@ Partial Public Class Cobranzas2
                                 sql = ""
                                 ' Notes keep their own code sequence in FACTURAAFECTADA2, separate
                                 ' from FACTURAAFECTADA.
-                                sql = "SELECT MAX(CODAFECTADA2)AS MAXAFECTADA FROM FACTURAAFECTADA2"
+                                sql = "SELECT MAX(CODAFECTADA2)AS MAXAFECTADA FROM FACTURAAFECTADA2 WITH (UPDLOCK, HOLDLOCK)"
                                 cmd.CommandText = sql
                                 dr = cmd.ExecuteReader
                                 Try
