@@ -247,7 +247,7 @@ Partial Public Class ExtraMuro
                 If ingre = "" Or ingre = "NULL" Then
                     TextBox32.Text = "" : TextBox33.Text = ""
                 ElseIf ingre = "S" Or ingre = "s" Then
-                    TextBox32.Text = ingre
+                    TextBox32.Text = UCase(ingre)
                 Else
                     TextBox33.Text = ingre
                 End If
