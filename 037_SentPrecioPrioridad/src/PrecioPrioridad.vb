@@ -158,15 +158,17 @@ Public Class PrecioPrioridad
                     ' Moving down the list: entries after the old slot, up to and including the
                     ' new one, move up one. For example, ordenant=2 and orden=5 turn 3,4,5 into
                     ' 2,3,4.
-                    sql = "UPDATE PRECIOPrioridad SET ORDEN = ORDEN-1 WHERE ORDEN > " & ordenant & " and ORDEN <= " & orden & " "
+                    sql = "UPDATE PRECIOPrioridad SET ORDEN = ORDEN-1 WHERE ORDEN > " & ordenant & " and ORDEN <= " & orden & " AND CODEMPRESA = (SELECT CODEMPRESA FROM PRECIOPrioridad WHERE CODPrioridad = @codPrioridadOrden) "
                     cmd.CommandText = sql
+                    cmd.Parameters.AddWithValue("@codPrioridadOrden", codPrioridad)
                     rows = cmd.ExecuteNonQuery()
                 Else
                     sql = ""
                     ' Moving up the list: entries from the new slot up to the old one move down
                     ' one. For example, orden=2 and ordenant=5 turn 2,3,4 into 3,4,5.
-                    sql = "UPDATE PRECIOPrioridad SET ORDEN = ORDEN+1 WHERE ORDEN >= " & orden & " and ORDEN < " & ordenant & " "
+                    sql = "UPDATE PRECIOPrioridad SET ORDEN = ORDEN+1 WHERE ORDEN >= " & orden & " and ORDEN < " & ordenant & " AND CODEMPRESA = (SELECT CODEMPRESA FROM PRECIOPrioridad WHERE CODPrioridad = @codPrioridadOrden) "
                     cmd.CommandText = sql
+                    cmd.Parameters.AddWithValue("@codPrioridadOrden", codPrioridad)
                     rows = cmd.ExecuteNonQuery()
                 End If
             End If
