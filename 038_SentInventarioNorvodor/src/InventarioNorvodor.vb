@@ -732,7 +732,7 @@ VALUES(" & coddif & ", " & codigoSucursal & ", " & codigoproducto & ", CAST(CONV
                 End If
 
                 Dim CabeceraAjustePos As New Ajuste(codigoSucursal, cotizacion1, cotizacion2, numAjuste, 0, listadetalle)
-                Dim CabeceraAjusteNeg As New Ajuste(codigoSucursal, cotizacion1, cotizacion2, numAjuste, 0, listadetalle2)
+                Dim CabeceraAjusteNeg As New Ajuste(codigoSucursal, cotizacion1, cotizacion2, numAjuste2, 0, listadetalle2)
 
                 Dim item As Integer = 0
                 For Each d As AjusteDetalle In CabeceraAjustePos.Detalle
