@@ -721,7 +721,7 @@ SELECT @NUMEROCOMPROBANTE"
                     " VALUES (" & codajustePosit &
                             "," & codmoneda1 &
                             ", " & codigoUsuario &
-                            ", 1, " & codigoSucursal &
+                            ", " & codigoEmpresa & ", " & codigoSucursal &
                             ", " & codcomprobanteAjusteP &
                             ",  '" & numcomprobanteAjustePosit &
                             "', '" & fecha & "', 2, 1, " &
@@ -741,7 +741,7 @@ SELECT @NUMEROCOMPROBANTE"
                     " VALUES (" & codajusteNeg &
                             "," & codmoneda1 &
                             ", " & codigoUsuario &
-                            ", 1, " & codigoSucursal &
+                            ", " & codigoEmpresa & ", " & codigoSucursal &
                             ", " & codcomprobanteAjusteN &
                             ",  '" & numcomprobanteAjusteNeg &
                             "', '" & fecha & "', 2, 0, " &
