@@ -366,9 +366,10 @@ VALUES (" & codinventarioApertura & " ," & desde_prod & ", " & hasta_prod & ",
         Dim hasta_linea As String
         Dim bloqueado As Integer
         Try
-            funcion.ExecuteScalar("DECLARE @CODINVENTARIO1 AS INT
+            cmd.CommandText = "DECLARE @CODINVENTARIO1 AS INT
 SET @CODINVENTARIO1 = " & codInventario & "
-DELETE FROM APERTURACIERREINVENTARIODET WHERE CODINVENTARIOAPERTURA = @CODINVENTARIO1")
+DELETE FROM APERTURACIERREINVENTARIODET WHERE CODINVENTARIOAPERTURA = @CODINVENTARIO1"
+            cmd.ExecuteNonQuery()
 
             sql = "DECLARE @CODINVENTARIO AS INT,@CODPRODUCTODESDE AS INT,@CODPRODUCTOHASTA AS INT,@CODRUBRODESDE AS INT,
 @CODRUBROHASTA AS INT,@CODFAMILIADESDE AS INT,@CODFAMILIAHASTA AS INT,@CODLINEADESDE AS INT,
@@ -557,7 +558,7 @@ SET @CODAPERTURA = " & dtnoCerradas.Rows(barridoInventario)("CODINVENTARIOAPERTU
                     codProd = CInt(dtObtener.Rows(barridoObtener).Item("CODPRODUCTO"))
 
                     Dim stocksucursal As String
-                    stocksucursal = funcion.ExecuteScalar("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODSUCURSAL = " & codigoSucursal &
+                    stocksucursal = EscalarEnTransaccion("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODSUCURSAL = " & codigoSucursal &
                     " AND CODPRODUCTO = " & codProd)
 
                     If stocksucursal = "" Then
@@ -568,7 +569,7 @@ SET @CODAPERTURA = " & dtnoCerradas.Rows(barridoInventario)("CODINVENTARIOAPERTU
 
                     stockInicial = CInt(dtObtener.Rows(barridoObtener).Item("CANTIDAD"))
 
-                    existeProd = funcion.ExecuteScalar("SELECT CASE WHEN (SELECT COUNT(*) FROM PRODUCTOSUCURSAL 
+                    existeProd = EscalarEnTransaccion("SELECT CASE WHEN (SELECT COUNT(*) FROM PRODUCTOSUCURSAL 
 WHERE CODPRODUCTO = " & codProd & " AND CODSUCURSAL = " & codigoSucursal & ") > 0 THEN 1 ELSE 0 END")
 
                     costopp = funcion.ExecuteScalar("SELECT ISNULL(COSTOPP,0) FROM PRODUCTOS WHERE CODPRODUCTO = " & codProd)
@@ -592,7 +593,7 @@ WHERE CODPRODUCTO = " & codProd & " AND CODSUCURSAL = " & codigoSucursal & ") > 
                         Dim sqlUPDATEINSERTPRODUCTOSUCURSAL As String
                         sqlUPDATEINSERTPRODUCTOSUCURSAL = "UPDATE PRODUCTOSUCURSAL SET CANTIDAD = " & stockInicial & ",COSTOPPALCIERRE = " & costopp.Replace(",", ".") & " WHERE CODPRODUCTO = " & codProd & " AND CODSUCURSAL = " & codigoSucursal
 
-                        funcion.ExecuteNonQuery(sqlUPDATEINSERTPRODUCTOSUCURSAL)
+                        EjecutarEnTransaccion(sqlUPDATEINSERTPRODUCTOSUCURSAL)
 
                     Else
 
@@ -614,12 +615,12 @@ ULTIMOINVENTARIO,UBICACION,FECGRA,COSTOPPALCIERRE,CANTIDADLIMITE)
 VALUES (@CODPRODUCTO,@CODSUCURSAL,@CANTIDAD,@STOCKINICIAL,
 @ULTIMOINVENTARIO,@UBICACION,@FECGRA,@COSTOPPALCIERRE,@CANTIDADLIMITE)"
 
-                        funcion.ExecuteNonQuery(sqlINSERTPROUDCTOSUCURSAL)
+                        EjecutarEnTransaccion(sqlINSERTPROUDCTOSUCURSAL)
 
                     End If
 
                     Dim codDiferencia As Integer
-                    codDiferencia = funcion.ExecuteScalar("SELECT MAX(CODDIFERENCIA) + 1 FROM INVENTARIODIFERENCIA")
+                    codDiferencia = EscalarEnTransaccion("SELECT MAX(CODDIFERENCIA) + 1 FROM INVENTARIODIFERENCIA")
 
                     Dim sqlInsertDiferencia As String
                     sqlInsertDiferencia = "INSERT INTO INVENTARIODIFERENCIA(CODDIFERENCIA, CODSUCURSAL, CODPRODUCTO, FECHACIERRE, 
@@ -627,7 +628,7 @@ CANTIDADENCONTRADA, STOCKACTUAL, COSTOPPALCIERRE, TIPOINVENTARIO, CODUSUARIO, CO
 VALUES(" & codDiferencia & ", " & codigoSucursal & ", " & codProd & ", CAST(CONVERT(DATE, GETDATE()) AS DATETIME) , 
 " & stockInicial & ", " & stockActual & ", " & costopp.Replace(",", ".") & ", " & correlativoAjusteposit & ", " & codigoUsuario & ", " & codigoEmpresa & ", GETDATE(), " & costoultimo.Replace(",", ".") & ",1) "
 
-                    funcion.ExecuteNonQuery(sqlInsertDiferencia)
+                    EjecutarEnTransaccion(sqlInsertDiferencia)
 
                     Try
                         Dim sqlCantInventariosPorControlador As String
@@ -646,7 +647,7 @@ VALUES(" & codDiferencia & ", " & codigoSucursal & ", " & codProd & ", CAST(CONV
 
                             Dim sqlEstado As String
                             sqlEstado = "UPDATE INVENTARIO SET ESTADO = 1 WHERE CODINVENTARIO = " & dtInventariosControlador.Rows(barridoCodInventariosControlador)("CODINVENTARIO")
-                            funcion.ExecuteNonQuery(sqlEstado)
+                            EjecutarEnTransaccion(sqlEstado)
 
                         Next
 
@@ -713,9 +714,9 @@ END
 SELECT @NUMEROCOMPROBANTE"
 
                 If detallesAjustePosit.Count > 0 Then
-                    codajustePosit = funcion.ExecuteScalar("SELECT MAX(CODAJUSTE) + 1 FROM AJUSTE")
+                    codajustePosit = EscalarEnTransaccion("SELECT MAX(CODAJUSTE) + 1 FROM AJUSTE")
 
-                    numcomprobanteAjustePosit = funcion.ExecuteScalar(sql)
+                    numcomprobanteAjustePosit = EscalarEnTransaccion(sql)
 
                     sqlAjuste = "INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) " &
                     " VALUES (" & codajustePosit &
@@ -729,13 +730,13 @@ SELECT @NUMEROCOMPROBANTE"
                             ", " & cotizacion2 &
                             ", 0, GETDATE())"
 
-                    funcion.ExecuteNonQuery(sqlAjuste)
+                    EjecutarEnTransaccion(sqlAjuste)
                 End If
 
                 If detallesAjusteNeg.Count > 0 Then
-                    codajusteNeg = funcion.ExecuteScalar("SELECT MAX(CODAJUSTE) + 1 FROM AJUSTE")
+                    codajusteNeg = EscalarEnTransaccion("SELECT MAX(CODAJUSTE) + 1 FROM AJUSTE")
 
-                    numcomprobanteAjusteNeg = funcion.ExecuteScalar(sql)
+                    numcomprobanteAjusteNeg = EscalarEnTransaccion(sql)
 
                     sqlAjuste = "INSERT INTO AJUSTE(CODAJUSTE, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMAJUSTE, FECHAAJUSTE, CODCONCEPTO, TIPOAJUSTE, COTIZACION1, COTIZACION2, TOTALCOSTOAJUSTE, FECGRA) " &
                     " VALUES (" & codajusteNeg &
@@ -749,7 +750,7 @@ SELECT @NUMEROCOMPROBANTE"
                             ", " & cotizacion2 &
                             ", 0, GETDATE())"
 
-                    funcion.ExecuteNonQuery(sqlAjuste)
+                    EjecutarEnTransaccion(sqlAjuste)
                 End If
 
                 Dim ajustePositivo As Ajuste
@@ -768,7 +769,7 @@ SELECT @NUMEROCOMPROBANTE"
 COSTOPROMEDIO,COSTOULTIMO,COTIZACION1,COTIZACION2,LINEANUMERO) 
 VALUES (" & codajustePosit & "," & det.codproducto & "," & det.cantidadajuste & ",
 " & det.costopromedio.ToString.Replace(",", ".") & "," & det.costoultimo.ToString.Replace(",", ".") & ",null,null," & linea & ")"
-                    funcion.ExecuteNonQuery(sqlDetalleAjuste)
+                    EjecutarEnTransaccion(sqlDetalleAjuste)
                 Next
                 Dim linea2 As Integer
                 linea2 = 0
@@ -780,13 +781,13 @@ VALUES (" & codajustePosit & "," & det.codproducto & "," & det.cantidadajuste & 
 COSTOPROMEDIO,COSTOULTIMO,COTIZACION1,COTIZACION2,LINEANUMERO) 
 VALUES (" & codajusteNeg & "," & det.codproducto & "," & det.cantidadajuste & ",
 " & det.costopromedio.ToString.Replace(",", ".") & "," & det.costoultimo.ToString.Replace(",", ".") & ",null,null," & linea2 & ")"
-                    funcion.ExecuteNonQuery(sqlDetalleAjuste)
+                    EjecutarEnTransaccion(sqlDetalleAjuste)
                 Next
 
                 Dim sqlfechaFin As String
                 sqlfechaFin = "UPDATE APERTURACIERREINVENTARIOCAB SET FECHAFIN = GETDATE() WHERE CODINVENTARIOAPERTURA = " & dtnoCerradas.Rows(barridoInventario)("CODINVENTARIOAPERTURA")
 
-                funcion.ExecuteNonQuery(sqlfechaFin)
+                EjecutarEnTransaccion(sqlfechaFin)
 
                 detallesAjusteNeg.Clear()
                 detallesAjustePosit.Clear()
@@ -805,5 +806,14 @@ VALUES (" & codajusteNeg & "," & det.codproducto & "," & det.cantidadajuste & ",
         End Try
 
     End Function
+    Private Function EscalarEnTransaccion(ByVal consulta As String) As Object
+        cmd.CommandText = consulta
+        Dim valor As Object = cmd.ExecuteScalar()
+        Return If(IsDBNull(valor), Nothing, valor)
+    End Function
+    Private Sub EjecutarEnTransaccion(ByVal consulta As String)
+        cmd.CommandText = consulta
+        cmd.ExecuteNonQuery()
+    End Sub
 
 End Class
