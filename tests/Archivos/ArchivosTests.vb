@@ -279,6 +279,23 @@ Public Class ArchivosTests
     End Sub
 
     <Fact>
+    Public Sub PrioridadDePrecios_AltaDelanteDeOtra_NoMueveLasDeOtraEmpresa()
+        Valor("INSERT INTO PRECIOPRIORIDAD (CODPRIORIDAD, CODEMPRESA, NUMPRIORIDAD, DESPRIORIDAD, ORDEN) VALUES (96, 2, '96', 'OTRA EMPRESA', 1) " &
+              "INSERT INTO PRECIOPRIORIDAD (CODPRIORIDAD, CODEMPRESA, NUMPRIORIDAD, DESPRIORIDAD, ORDEN) VALUES (97, 1, '97', 'PRIORIDAD 97', 1)")
+        Sesion.Abrir()
+        Dim prioridad = CType(Sesion.Pulsar("PrioridadDePreciosToolStripMenuItem"), PrecioPrioridad)
+        Pulsar(prioridad.cmdNuevo)
+        prioridad.TextBox2.Text = "P2"
+        prioridad.TextBox3.Text = "MAYORISTA"
+        prioridad.TextBox4.Text = "1"
+        Pulsar(prioridad.cmdGrabar)
+        Assert.Equal(1D, CDec(Valor("SELECT ORDEN FROM PRECIOPRIORIDAD WHERE NUMPRIORIDAD = 'P2' AND CODEMPRESA = 1")))
+        Assert.Equal(2D, CDec(Valor("SELECT ORDEN FROM PRECIOPRIORIDAD WHERE CODPRIORIDAD = 97")))
+        Assert.Equal(1D, CDec(Valor("SELECT ORDEN FROM PRECIOPRIORIDAD WHERE CODPRIORIDAD = 96")))
+        prioridad.Close()
+    End Sub
+
+    <Fact>
     Public Sub UnidadDeMedida_DesdeElMenu_GrabaLaUnidad()
         Sesion.Abrir()
         Dim unidad = CType(Sesion.Pulsar("UnidadDeMedidaToolStripMenuItem"), UnidadMedida)
