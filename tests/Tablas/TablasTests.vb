@@ -59,6 +59,26 @@ Public Class TablasTests
         End Using
     End Sub
 
+    ''' <summary>Tipo de Cliente: Modificar, a new number typed, Grabar: the row has the new number.</summary>
+    <Fact>
+    Public Sub TipoDeCliente_ModificarGrabaElNumeroNuevo()
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim f = Sesion.Pulsar("TipoDeClienteToolStripMenuItem")
+            Control(Of Button)(f, "cmdNuevo").PerformClick()
+            Control(Of TextBox)(f, "TextBox2").Text = "61"
+            Control(Of TextBox)(f, "TextBox3").Text = "TIPO A MODIFICAR"
+            Control(Of Button)(f, "cmdGrabar").PerformClick()
+            Control(Of Button)(f, "cmdUltimo").PerformClick()
+            Assert.Equal("61", Control(Of TextBox)(f, "TextBox2").Text)
+            Control(Of Button)(f, "cmdModificar").PerformClick()
+            Control(Of TextBox)(f, "TextBox2").Text = "62"
+            Control(Of Button)(f, "cmdGrabar").PerformClick()
+            Assert.Equal("62", Valor("SELECT RTRIM(NUMTIPOCLIENTE) FROM TIPOCLIENTE WHERE DESTIPOCLIENTE = 'TIPO A MODIFICAR' AND CODEMPRESA = 1"))
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
 
     ''' <summary>Types the text in the box and leaves it, as the user does, so that its Validated runs.</summary>
     Private Shared Sub Escribir(ByVal caja As TextBox, ByVal texto As String, ByVal siguiente As Control)
