@@ -325,7 +325,7 @@ Public Class DetPc
                     Return False
                 End If
             Catch ex As Exception
-
+                Throw
             Finally
                 dr.Close()
                 cnn.Close()
@@ -353,7 +353,7 @@ Public Class DetPc
                     Return False
                 End If
             Catch ex As Exception
-
+                Throw
             Finally
                 dr.Close()
                 cnn.Close()
@@ -433,7 +433,7 @@ Public Class DetPc
                     Return False
                 End If
             Catch ex As Exception
-
+                Throw
             Finally
                 dr.Close()
                 cnn.Close()
