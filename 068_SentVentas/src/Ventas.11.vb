@@ -377,6 +377,9 @@ Partial Public Class Ventas
 
                 End Try
 
+                If detalles.Rows(i).Item("CODPRODUCTO") = 7 Or detalles.Rows(i).Item("CODPRODUCTO") = 8 Or detalles.Rows(i).Item("CODPRODUCTO") = 9 Then
+                    Continue For
+                End If
                 Dim cantidadVentaStock As Decimal = detalles.Rows(i).Item("cantidad")
                 If cantidadVentaStock > stock And stocknegativo = "0" Then
                     codVenta = "0"
