@@ -688,7 +688,7 @@ VALUES(" & coddif & ", " & codigoSucursal & ", " & codigoproducto & ", CAST(CONV
                             EjecutarEnTransaccion(sqlupdateInv)
                         Next
                     Catch ex As Exception
-                        'No hacemos nada porque esto solo sirve para hacer el update
+                        Throw
                     End Try
 
                     'En caso de que la cantidad contada al Cierre de inventario sea igual a la almacenada en la tabla PRODUCTOSUCURSAL
