@@ -78,8 +78,6 @@ Partial Public Class Ventas
         promedioComision = promedioComision.Replace(".", "")
         promedioComision = promedioComision.Replace(",", ".")
 
-        _iva = _iva.Replace(".", "")
-        _iva = _iva.Replace(",", ".")
 
         Try
             sql = ""
@@ -121,7 +119,7 @@ Partial Public Class Ventas
                       "                    IMPUTAIVA,	IMPUTAIRE,	IMPUTAIRP_RSP,	NOIMPUTA, WHATSAPP)" & vbNewLine &
             " VALUES (@CODVENTA, 1, " & codUsuario & ", " & codEmpresa & ", " & codSucursal & ", " & codCliente & ", " & codComprobante & ", " & "/*@NUMEROCOMPROBANTE1*/@NUMVENTA, @NUMORDEN, " & "'" & fechaVenta & "', " & porcendescuento & ", " & codvendedor & ", " & tipoVenta & ", 1, 1, " & "@MODALIDAD, "
             If _exento = 0 Then
-                sql = sql & "0, " & _importe - _iva & ", " & _iva & ", " & total_descuento & ", " & estado & ", GETDATE(), " & tipoprecio & ", @DIRENVIO, " & comisionprofesional & ", " & codClienteprofesional & ", NULL, " & codcondicion & ", " & codlista & ", NULL, " & promedioComision & ", " & codPedido & ", " & entregado & ", " & cuotas & ", @BOLETA, " & "/*@TIMBRADO*/" & TimbradoVenta & ", " & "@HORARIO, @LLAMAR, @LLAMARDESDE, @LLAMARHASTA, @COBRARDESDE, @COBRARHASTA, " & SucCob & ", " & codCobrador & "," & IVA_VENTAS & ", " & IRE_VENTAS & ", " & IRP_RSP_VENTAS & ", " & NOIMPUTA_VENTAS & ", @WHATSAPP) " & vbNewLine &
+                sql = sql & "0, " & (Decimal.Parse(_importe, Globalization.CultureInfo.InvariantCulture) - Decimal.Parse(_iva, Globalization.CultureInfo.InvariantCulture)).ToString(Globalization.CultureInfo.InvariantCulture) & ", " & _iva & ", " & total_descuento & ", " & estado & ", GETDATE(), " & tipoprecio & ", @DIRENVIO, " & comisionprofesional & ", " & codClienteprofesional & ", NULL, " & codcondicion & ", " & codlista & ", NULL, " & promedioComision & ", " & codPedido & ", " & entregado & ", " & cuotas & ", @BOLETA, " & "/*@TIMBRADO*/" & TimbradoVenta & ", " & "@HORARIO, @LLAMAR, @LLAMARDESDE, @LLAMARHASTA, @COBRARDESDE, @COBRARHASTA, " & SucCob & ", " & codCobrador & "," & IVA_VENTAS & ", " & IRE_VENTAS & ", " & IRP_RSP_VENTAS & ", " & NOIMPUTA_VENTAS & ", @WHATSAPP) " & vbNewLine &
                 "SELECT @CODVENTA AS CODIGO, /*@NUMEROCOMPROBANTE*/@NUMVENTA AS NUMERO "
             Else
                 sql = sql & _importe & ", 0, 0, " & total_descuento & ", " & estado & ", GETDATE(), " & tipoprecio & ", @DIRENVIO, " & comisionprofesional & ", " & codClienteprofesional & ", NULL, " & codcondicion & ", " & codlista & ", NULL, " & promedioComision & ", " & codPedido & ", " & entregado & ", " & cuotas & ", @BOLETA, " & "/*@TIMBRADO*/" & TimbradoVenta & ", " & "@HORARIO, @LLAMAR, @LLAMARDESDE, @LLAMARHASTA, @COBRARDESDE, @COBRARHASTA, " & SucCob & ", " & codCobrador & "," & IVA_VENTAS & ", " & IRE_VENTAS & ", " & IRP_RSP_VENTAS & ", " & NOIMPUTA_VENTAS & ", @WHATSAPP) " & vbNewLine &
@@ -406,8 +404,6 @@ Partial Public Class Ventas
 
             If estado = 0 And Val(ModPago) = 1 Then
                 importeGs = _importe
-                importeGs = importeGs.Replace(".", "")
-                importeGs = importeGs.Replace(",", ".")
                 sql = ""
                 sql = "INSERT INTO FACTURACOBRAR(CODVENTA, CODNUMEROCUOTA, CODUSUARIO, CODEMPRESA, FECHAVCTO, IMPORTECUOTA, SALDOCUOTA, FECGRA) " &
                       "VALUES (" & codVenta & ", '1', " & codUsuario & ", " & codEmpresa & ", '" & FecVcto & "', " & importeGs & ", " & importeGs & ", GETDATE())"
