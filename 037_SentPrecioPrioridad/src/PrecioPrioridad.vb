@@ -153,6 +153,7 @@ Public Class PrecioPrioridad
             ' The shift runs before this row is rewritten. The row still holds ordenant, which
             ' both ranges exclude, so it is never shifted itself.
             If ordenant <> orden Then
+                cmd.Parameters.AddWithValue("@codPrioridadOrden", codPrioridad)
                 If ordenant < orden Then
                     sql = ""
                     ' Moving down the list: entries after the old slot, up to and including the
@@ -160,7 +161,6 @@ Public Class PrecioPrioridad
                     ' 2,3,4.
                     sql = "UPDATE PRECIOPrioridad SET ORDEN = ORDEN-1 WHERE ORDEN > " & ordenant & " and ORDEN <= " & orden & " AND CODEMPRESA = (SELECT CODEMPRESA FROM PRECIOPrioridad WHERE CODPrioridad = @codPrioridadOrden) "
                     cmd.CommandText = sql
-                    cmd.Parameters.AddWithValue("@codPrioridadOrden", codPrioridad)
                     rows = cmd.ExecuteNonQuery()
                 Else
                     sql = ""
@@ -168,7 +168,6 @@ Public Class PrecioPrioridad
                     ' one. For example, orden=2 and ordenant=5 turn 2,3,4 into 3,4,5.
                     sql = "UPDATE PRECIOPrioridad SET ORDEN = ORDEN+1 WHERE ORDEN >= " & orden & " and ORDEN < " & ordenant & " AND CODEMPRESA = (SELECT CODEMPRESA FROM PRECIOPrioridad WHERE CODPrioridad = @codPrioridadOrden) "
                     cmd.CommandText = sql
-                    cmd.Parameters.AddWithValue("@codPrioridadOrden", codPrioridad)
                     rows = cmd.ExecuteNonQuery()
                 End If
             End If
