@@ -90,7 +90,7 @@ Partial Public Class Ventas
                       "@NROTIMBRADO AS CHAR(3), " & vbNewLine &
                       "@TIMBRADO AS VARCHAR(18) " & vbNewLine &
                       "SET @NUMSUCURSAL = '" & numSucursalPertenece & "'" & vbNewLine &
-                      "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS) SET @CONDICION = 10 " & vbNewLine &
+                      "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)) SET @CONDICION = 10 " & vbNewLine &
                       "SET @NROTIMBRADO = '" & PuntoExpedicion2 & "' " & vbNewLine &
                       "SET @TIMBRADO = (SELECT NROTIMBRADO FROM DETPC WHERE CODSUCURSAL = " & codSucursal & " AND CODEMPRESA = " & codEmpresa & "AND CODCOMPROBANTE = " & codComprobante & " AND IP = " & codigo_ip & ") " & vbNewLine &
                       "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D " & vbNewLine &
@@ -213,7 +213,7 @@ Partial Public Class Ventas
                         ' PARA INSERTAR EL COSTO PROMEDIO
 
 
-                        Dim v_sql As String = "INSERT INTO VENTASDETALLE (CODPRODUCTO, CODVENTA, CODMONEDA, CANTIDADVENTA, PRECIOVENTABRUTO, PRECIOVENTANETO, IVA, LINEANUMERO, DESCRIPCIONPRODUCTO, LINEAPEDIDO, PORCENCOMI, [DESC], COSTOULTIMO, COSTOPROMEDIO, PRECIOVENTALISTA) VALUES (" & v_codProducto & ", " & v_codVenta & ", " & v_codMoneda & ", 1, " & v_precVenta & ", " & v_precVentaNeto & ", " & v_iva & ", 1, " & "@DESCRIPCION, " & "0, 0, 0, " & v_cotizacionDevolucion2 & ", " & v_precioCosto2 & ", " & v_precVentaLista2 & ")"
+                        Dim v_sql As String = "INSERT INTO VENTASDETALLE (CODPRODUCTO, CODVENTA, CODMONEDA, CANTIDADVENTA, PRECIOVENTABRUTO, PRECIOVENTANETO, IVA, LINEANUMERO, DESCRIPCIONPRODUCTO, LINEAPEDIDO, PORCENCOMI, [DESC], COSTOULTIMO, COSTOPROMEDIO, PRECIOVENTALISTA) VALUES (" & v_codProducto & ", " & v_codVenta & ", " & v_codMoneda & ", 1, " & v_precVenta.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & v_precVentaNeto.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & v_iva.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", 1, " & "@DESCRIPCION, " & "0, 0, 0, " & v_cotizacionDevolucion2.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & v_precioCosto2.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & v_precVentaLista2.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 
                         Dim det As New SqlClient.SqlCommand
                         det.Connection = cnn
@@ -318,7 +318,7 @@ Partial Public Class Ventas
                 sql = ""
                 sql = "DECLARE @CORTO AS VARCHAR(10), @LARGO AS VARCHAR(10), @CORTADO AS VARCHAR(10), @CLECHE AS VARCHAR(10), @CAPU AS VARCHAR(10), " &
                     "@CHOCO AS VARCHAR(10), @SOLA AS VARCHAR(10), @COCIDO AS VARCHAR(10), @NRO AS VARCHAR(10) " &
-                    "SET @NRO = (SELECT CODMAQUINA FROM MAQUINA WHERE NUMMAQUINA = '" & codBarra & "') " &
+                    "SET @NRO = (SELECT CODMAQUINA FROM MAQUINA WHERE NUMMAQUINA = @CODBARRA) " &
                     "UPDATE MAQUINACLIENTE SET BOLETA = @BOLETA, CORTOAN = '" & CORTOAN & "', LARGOAN = '" & LARGOAN & "', " &
                     "CORTADOAN = '" & CORTADOAN & "', CLECHEAN = '" & CLECHEAN & "', CAPUAN = '" & CAPUAN & "', CHOCOAN = '" & CHOCOAN & "', SOLAAN = '" & SOLAAN & "', " &
                     "COCIDOAN = '" & COCIDOAN & "', CORTOAC = '" & CORTOAC & "', LARGOAC = '" & LARGOAC & "', CORTADOAC = '" & CORTADOAC & "', " &
@@ -326,15 +326,17 @@ Partial Public Class Ventas
                     "COCIDOAC = '" & COCIDOAC & "', FECGRA = GETDATE() " &
                     "WHERE CODCLIENTE = " & codCliente & " " &
                     "AND CODMAQUINA = @NRO " &
-                    "AND NUMMAQUINA = " & numero & " "
+                    "AND NUMMAQUINA = @NUMERO "
                 comando.CommandText = sql
                 comando.Parameters.Clear()
                 comando.Parameters.AddWithValue("@BOLETA", If(BOLETA, ""))
+                comando.Parameters.AddWithValue("@CODBARRA", If(codBarra, ""))
+                comando.Parameters.AddWithValue("@NUMERO", If(numero, ""))
                 comando.ExecuteNonQuery()
 
                 sql = ""
                 sql = "INSERT INTO MAQUINACONSUMO(CODMAQUINA, NUMMAQUINA, CODCLIENTE, CODVENTA, CORTO, LARGO, CORTADO, CLECHE, CAPU, CHOCO, SOLA, COCIDO) " &
-                    "VALUES((SELECT CODMAQUINA FROM MAQUINA WHERE NUMMAQUINA = '" & codBarra & "'), '" & numero & "', " & codCliente & ", " & codVenta & ", '" & CORTOC & "', " &
+                    "VALUES((SELECT CODMAQUINA FROM MAQUINA WHERE NUMMAQUINA = @CODBARRA), @NUMERO, " & codCliente & ", " & codVenta & ", '" & CORTOC & "', " &
                     "'" & LARGOC & "', '" & CORTADOC & "', '" & CLECHEC & "', '" & CAPUC & "', " &
                     "'" & CHOCOC & "', '" & SOLAC & "', '" & COCIDOC & "')"
                 comando.CommandText = sql
@@ -430,7 +432,7 @@ Partial Public Class Ventas
                 vuelto = vuelto.Replace(",", ".")
 
                 sql = ""
-                sql = "DECLARE @CODIGO NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESO),0) + 1 FROM CAJAINGRESOS )" & vbNewLine &
+                sql = "DECLARE @CODIGO NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESO),0) + 1 FROM CAJAINGRESOS WITH (UPDLOCK, HOLDLOCK))" & vbNewLine &
                       "INSERT INTO CAJAINGRESOS(CODINGRESO, TIPOINGRESO, CODUSUARIO, CODEMPRESA, NUMCAJA, CODMONEDA, COTIZACION1, COTIZACION2, VUELTO, FECINGRESO, FECGRA, OBSERVACION, CODCOBRADOR) " &
                       "VALUES(@CODIGO, 0, " & codUsuario & ", " & codEmpresa & ", " & numCaja & ", " & codMoneda & ", " & cotizacion1 & ", " & cotizacion2 & ", " & vuelto & ", '" & fechaVenta & "', GETDATE(), '', " & codCobrador & ") " & vbNewLine &
                       "INSERT INTO CAJAFACTURASCOBRADAS(CODINGRESO, CODVENTA) VALUES(@CODIGO, " & codVenta & ") SELECT @CODIGO AS CODIGO "
