@@ -94,7 +94,7 @@ Partial Public Class Ventas
                   "@NROTIMBRADO AS CHAR(3), " & vbCrLf & _
                   "@TIMBRADO AS VARCHAR(18) " & vbCrLf & _
                   "SET @NUMSUCURSAL = @pNumSucursal" & vbCrLf & _
-                  "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS) " & _
+                  "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)) " & _
                   "SET @CONDICION = 10 " & vbCrLf & _
                   "SET @NROTIMBRADO = @pNroTimbrado " & vbCrLf & _
                   "SET @TIMBRADO = (SELECT NROTIMBRADO FROM DETPC D WHERE EXISTS (SELECT 1 FROM PC WHERE PC.IP = D.IP AND PC.CODSUCURSAL = D.CODSUCURSAL AND PC.CODSUCURSALCOB = " & SucCob & ") AND CODCOMPROBANTE = " & codComprobante & " ) " & vbCrLf & _
@@ -237,9 +237,9 @@ Partial Public Class Ventas
                                                 VENT & ", " & _
                                                 MONEDA & ", " & _
                                                 "1, " & _
-                                                PRECIO & ", " & _
-                                                gravi & ", " & _
-                                                porciva & ", 1, " & _
+                                                PRECIO.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & _
+                                                gravi.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & _
+                                                porciva.ToString(Globalization.CultureInfo.InvariantCulture) & ", 1, " & _
                                                 "@pDescripcion, " & _
                                                 "0, 0, 0, " & _
                                                 COSTO1 & ", " & _
@@ -487,7 +487,7 @@ Partial Public Class Ventas
                 vuelto = vuelto.Replace(".", "")
                 vuelto = vuelto.Replace(",", ".")
                 sql = ""
-                sql = "DECLARE @CODIGO NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESO),0) + 1 FROM CAJAINGRESOS )" & vbCrLf & _
+                sql = "DECLARE @CODIGO NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESO),0) + 1 FROM CAJAINGRESOS WITH (UPDLOCK, HOLDLOCK) )" & vbCrLf & _
                       "INSERT INTO CAJAINGRESOS(CODINGRESO, TIPOINGRESO, CODUSUARIO, CODEMPRESA, NUMCAJA, CODMONEDA, COTIZACION1, COTIZACION2, VUELTO, FECINGRESO, FECGRA, OBSERVACION, CODCOBRADOR) " & _
                       "VALUES(@CODIGO, 0, " & _
                       codUsuario & ", " & _
@@ -580,12 +580,14 @@ Partial Public Class Ventas
                     Det3 = Det3.Replace(".", "")
                     Det3 = Det3.Replace(",", ".")
                     sql = ""
+                    cmd.Parameters.Clear()
+                    cmd.Parameters.AddWithValue("@pNumTarjeta", "" & dtTarjeta.Rows(i)("Numero"))
                     sql = "INSERT CAJATARJETAS(CODFORMACOBRO, CODINGRESO, CODTARJETA, NUMTARJETA, IMPORTE, ESTADO, CODMONEDA, COTIZACION1, COTIZACION2) " & _
                           "VALUES(" & clave & ", " & _
                           codFacRe & ", " & _
                           dtTarjeta.Rows(i)("CodTarjeta") & ", " & _
                           "" & _
-                          dtTarjeta.Rows(i)("Numero") & ", " & _
+                          "@pNumTarjeta, " & _
                           Det3 & ", " & _
                           "0, " & _
                           row("CodMoneda") & ", " & _
@@ -610,12 +612,14 @@ Partial Public Class Ventas
                     Det3 = Det3.Replace(".", "")
                     Det3 = Det3.Replace(",", ".")
                     sql = ""
+                    cmd.Parameters.Clear()
+                    cmd.Parameters.AddWithValue("@pNumNotaCredito", "" & dtNotaCredito.Rows(i)("Numero"))
                     sql = "INSERT CAJANOTACREDITO(CODFORMACOBRO, CODINGRESO, CODCOMPROBANTE, NUMNOTACREDITO, IMPORTE, ESTADO, CODMONEDA, COTIZACION1, COTIZACION2) " & _
                           "VALUES(" & clave & ", " & _
                           codFacRe & ", " & _
                           codComproNC & ", " & _
                           "" & _
-                          dtNotaCredito.Rows(i)("Numero") & ", " & _
+                          "@pNumNotaCredito, " & _
                           Det3 & ", " & _
                           "0, " & _
                           row("CodMoneda") & ", " & _
