@@ -248,7 +248,7 @@ Partial Public Class Ventas
                     ' reuses it for the header, the CAJAFACTURASCOBRADAS link and the final
                     ' SELECT, so all three agree. With a maximum of 41, every row gets 42.
                     ' fechaVenta is spliced in as text in the current culture's date format.
-                    sql = "DECLARE @CODIGO NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESO),0) + 1 FROM CAJAINGRESOS )" & vbCrLf &
+                    sql = "DECLARE @CODIGO NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESO),0) + 1 FROM CAJAINGRESOS WITH (UPDLOCK, HOLDLOCK) )" & vbCrLf &
                             "INSERT INTO CAJAINGRESOS(CODINGRESO, TIPOINGRESO, CODUSUARIO, CODEMPRESA, NUMCAJA, CODMONEDA, COTIZACION1, COTIZACION2, VUELTO, FECINGRESO, FECGRA, OBSERVACION, CODCOBRADOR) " &
                             "VALUES(@CODIGO, 0, " & codUsuario & ", " & codEmpresa & ", " &
                                     numCaja & ", " & codMoneda & ", " &
@@ -443,7 +443,7 @@ Partial Public Class Ventas
                                         "@COTIZACION1, @COTIZACION2)"
                         command.CommandText = sql
                         command.Parameters.Clear()
-                        command.Parameters.AddWithValue("@NUMNOTACREDITO", dtNotaCredito.Rows(i).Item("Numero"))
+                        command.Parameters.AddWithValue("@NUMNOTACREDITO", _dtNotaCredito.Rows(i).Item("Numero"))
                         command.Parameters.AddWithValue("@IMPORTE", importe)
                         command.Parameters.AddWithValue("@CODMONEDA", fila.Item("CodMoneda"))
                         command.Parameters.AddWithValue("@COTIZACION1", cotizacion)
@@ -561,7 +561,7 @@ Partial Public Class Ventas
             Dim ModPAgoAntigua As Integer = sentFuncion.EjecutarConsultaRapida2_0("SELECT MODALIDADPAGO FROM VENTAS WITH(NOLOCK) WHERE CODVENTA = " & cod_venta)
             If ModPAgoAntigua = 1 And ModPago = 0 Then
 
-                If Val(sentFuncion.EjecutarConsultaRapida2_0("SELECT COUNT(1) FROM FACTURAAFECTADA WHERE CODVENTA = " & cod_venta)) > 0 Then
+                If Val(sentFuncion.EjecutarConsultaRapida2_0("SELECT COUNT(1) FROM FACTURAAFECTADA WHERE CODVENTA = " & cod_venta)) = 0 Then
                     sql = ""
                     sql = "DELETE FROM FACTURACOBRAR WHERE CODVENTA = " & cod_venta & vbCrLf &
                           "UPDATE VENTAS SET MODALIDADPAGO = 0 WHERE CODVENTA = " & cod_venta
@@ -569,12 +569,13 @@ Partial Public Class Ventas
                     command.CommandText = sql
                     command.ExecuteNonQuery()
 
+                Else
+                    ' A request from mode 1 to mode 0 with payments ends here with False. Commit is never
+                    ' reached, and the Finally block still closes the connection.
+                    MsgBox("No se puede cambiar la modalidad de pago ya que existen pagos a esta factura!", MsgBoxStyle.Information)
+                    resultado = False
+                    Exit Function
                 End If
-                ' Any request from mode 1 to mode 0 ends here with False. Commit is never reached,
-                ' and the Finally block still closes the connection.
-                MsgBox("No se puede cambiar la modalidad de pago ya que existen pagos a esta factura!", MsgBoxStyle.Information)
-                resultado = False
-                Exit Function
 
             End If
 
