@@ -42,9 +42,12 @@ Partial Public Class Ventas
                 "LEFT OUTER JOIN COBRADOR CB ON V.CODCOBRADOR = CB.CODCOBRADOR  LEFT OUTER JOIN PEDIDO PD ON PD.CODPEDIDO = V.CODPEDIDO LEFT OUTER JOIN TIPOCOMPROBANTE TCP ON TCP.CODCOMPROBANTE = PD.CODCOMPROBANTE WHERE V.CODVENTA = " & codigo_de_busqueda & " AND V.ESTADO <> 5 "
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ' The connection is closed here; the filled DataSet stays usable afterwards.
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ' The connection is closed here; the filled DataSet stays usable afterwards.
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
