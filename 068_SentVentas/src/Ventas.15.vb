@@ -39,17 +39,22 @@ Partial Public Class Ventas
         End If
         Dim cmd As New SqlCommand
 
-        ser = New BD.ABD
-        cnn = New SqlConnection
-        cnn = ser.Abrir()
-
-        costo_promedio = 0
-
         ' CDbl throws on non-numeric text. Zero means no professional client, so the column gets
         ' NULL.
         If CDbl(codClienteprofesional) = 0 Then
             codClienteprofesional = "NULL"
         End If
+
+        ' Drops the thousands dots, then turns the decimal comma into a dot. For example,
+        ' "1.234,50" becomes "1234.50".
+        promedioComision = promedioComision.Replace(".", "")
+        promedioComision = promedioComision.Replace(",", ".")
+
+        ser = New BD.ABD
+        cnn = New SqlConnection
+        cnn = ser.Abrir()
+
+        costo_promedio = 0
 
         b = Date.Parse(Now, formato)
         strFecha = b
@@ -60,11 +65,6 @@ Partial Public Class Ventas
         myTrans = cnn.BeginTransaction(System.Data.IsolationLevel.ReadCommitted, "Comprobanteventas")
         cmd.Connection = cnn
         cmd.Transaction = myTrans
-
-        ' Drops the thousands dots, then turns the decimal comma into a dot. For example,
-        ' "1.234,50" becomes "1234.50".
-        promedioComision = promedioComision.Replace(".", "")
-        promedioComision = promedioComision.Replace(",", ".")
 
         Try
             Dim codventa As Long
