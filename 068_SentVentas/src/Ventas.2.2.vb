@@ -47,12 +47,6 @@ Partial Public Class Ventas
 
         costo_promedio = 0
 
-        ' The string is compared numerically to 0. A professional client code of 0 is then
-        ' replaced so that it is stored as NULL.
-        If codClienteprofesional = 0 Then
-            codClienteprofesional = "NULL"
-        End If
-
         Dim _fechaAct As Date
 
         _fechaAct = Date.Parse(Now, formato)
@@ -65,11 +59,16 @@ Partial Public Class Ventas
         comm.Transaction = trx
 
 
-        ' promedioComision is converted here, before the Try, from "1.234,56" style to "1234.56"
-        ' style.
-        promedioComision = promedioComision.Replace(".", "")
-        promedioComision = promedioComision.Replace(",", ".")
         Try
+            ' The string is compared numerically to 0. A professional client code of 0 is then
+            ' replaced so that it is stored as NULL.
+            If codClienteprofesional = 0 Then
+                codClienteprofesional = "NULL"
+            End If
+            ' promedioComision is converted here, at the start of the Try, from "1.234,56" style
+            ' to "1234.56" style.
+            promedioComision = promedioComision.Replace(".", "")
+            promedioComision = promedioComision.Replace(",", ".")
             Dim preciocompra As String
             Dim precioventabruto As String
             Dim precioventaneto As String
@@ -129,14 +128,14 @@ Partial Public Class Ventas
             "@NUMSUCURSAL AS CHAR(3), " & vbNewLine & _
             "@NROTIMBRADO AS CHAR(3) " & vbNewLine & _
             "SET @NUMSUCURSAL = @P_NUMSUCURSAL" & vbNewLine & _
-            "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS)" & _
+            "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK))" & _
             " SET @CONDICION = 10 " & vbNewLine & _
             "SET @NROTIMBRADO = @P_NROTIMBRADO " & vbNewLine & _
-            "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D " & vbNewLine & _
+            "SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D " & vbNewLine & _
             "WHERE D.CODEMPRESA = " & codEmpresa & " " & vbNewLine & _
             "AND D.CODSUCURSAL = " & codSucursal & " " & vbNewLine & _
             "AND D.IP = @P_IP " & vbNewLine & _
-            "AND D.CODCOMPROBANTE = " & codCompro & ") " & vbNewLine & _
+            "AND D.CODCOMPROBANTE = " & codCompro & "), 1) " & vbNewLine & _
             "WHILE @CONDICION = 10 " & vbNewLine & _
             "	BEGIN " & vbNewLine & _
             "       SET @NUMEROCOMPROBANTE1 = @NUMSUCURSAL + @NROTIMBRADO + " & _
@@ -563,7 +562,6 @@ Partial Public Class Ventas
                     GoTo ttttt
                 End If
             End Try
-            MsgBox("Error" & vbNewLine & ex.Message)
             insertar_15022013 = 0
         Finally
             ' The connection is closed on every path that passes through the Try, including both
