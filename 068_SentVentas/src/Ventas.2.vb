@@ -99,7 +99,7 @@ Partial Public Class Ventas
                   "@NUMSUCURSAL AS CHAR(3), " + vbCrLf + _
                   "@NROTIMBRADO AS CHAR(3) " + vbCrLf + _
                   "SET @NUMSUCURSAL = @pNumSucursal" + vbCrLf + _
-                  "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS) SET @CONDICION = 10 " + vbCrLf + _
+                  "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)) SET @CONDICION = 10 " + vbCrLf + _
                   "SET @NROTIMBRADO = @pNroTimbrado " + vbCrLf + _
                   "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D " + vbCrLf + _
                   "WHERE D.CODEMPRESA = " & codEmpresa & " " + vbCrLf + _
@@ -140,7 +140,7 @@ Partial Public Class Ventas
                   " WHERE IP = @pIp" + _
                   " AND CODEMPRESA = " & codEmpresa & _
                   " AND CODSUCURSAL = " & codSucursal & _
-                  " AND CODCOMPROBANTE = " & codCompro + _
+                  " AND CODCOMPROBANTE = " & codCompro & _
                   " SELECT @CODVENTA AS CODIGO, @NUMEROCOMPROBANTE AS NUMERO "
 
             cmd.CommandText = sql
