@@ -56,14 +56,14 @@ Partial Public Class Ventas
                   "@NUMSUCURSAL AS CHAR(3), " & vbCrLf & _
                   "@NROTIMBRADO AS CHAR(3) " & vbCrLf & _
                   "SET @NUMSUCURSAL = @PNUMSUCURSAL" & vbCrLf & _
-                  "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS) " & _
+                  "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)) " & _
                   "SET @CONDICION = 10 " & vbCrLf & _
                   "SET @NROTIMBRADO = @PNROTIMBRADO " & vbCrLf & _
-                  "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D " & vbCrLf & _
+                  "SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D " & vbCrLf & _
                   "WHERE D.CODEMPRESA = " & codEmpresa & " " & vbCrLf & _
                   "AND D.CODSUCURSAL = " & codSucursal & " " & vbCrLf & _
                   "AND D.IP = @IP " & vbCrLf & _
-                  "AND D.CODCOMPROBANTE = " & codCompro & ") " & vbCrLf & _
+                  "AND D.CODCOMPROBANTE = " & codCompro & "), 1) " & vbCrLf & _
                   "WHILE @CONDICION = 10 " & vbCrLf & _
                   "	BEGIN " & vbCrLf & _
                   "       SET @NUMEROCOMPROBANTE1 = @NUMSUCURSAL + @NROTIMBRADO + REPLICATE('0', 7 - LEN(@NUMORDEN)) + RTRIM(@NUMORDEN) " & vbCrLf & _
