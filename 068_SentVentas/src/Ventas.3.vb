@@ -48,6 +48,7 @@ Partial Public Class Ventas
 
                     promocion = detalles.Rows(I).Item("CODPROMOCION")
                     precio = detalles.Rows(I).Item("importe")
+                    precio = precio.Replace(".", "")
                     precio = precio.Replace(",", ".")
                     sql = ""
 
@@ -87,6 +88,7 @@ Partial Public Class Ventas
 
                 promocion = detalles.Rows(I).Item("CODPROMOCION")
                 precio = detalles.Rows(I).Item("importe")
+                precio = precio.Replace(".", "")
                 precio = precio.Replace(",", ".")
 
                 If detalles.Rows(I).Item("CODPROMOCION") <> 0 Then
