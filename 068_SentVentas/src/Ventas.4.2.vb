@@ -80,7 +80,7 @@ Partial Public Class Ventas
                   "@P_COTIZACION2, @P_MODALIDAD, @P_TOTALEXENTA, @P_TOTALGRAVADA, @P_TOTALIVA, @P_TOTALDESCUENTO, " & estado & ", GETDATE(), " &
                   tipoprecio & ", @P_DIRENVIO, @P_COMISIONPROFESIONAL, @P_CODCLIENTEPROFESIONAL, 1, " & codlista & ",@P_PROMEDIOCOMISION, null, " & vbCrLf &
                   "0, 0, @P_TIMBRADO ,@P_IVA_VENTAS, @P_IRE_VENTAS, @P_IRP_RSP_VENTAS, @P_NOIMPUTA_VENTAS, @P_SUCURSALCOB, @P_SERIE, @P_INICIOVALIDEZ ) " &
-                  "UPDATE DETPC SET ULTIMO =  @NUMORDEN WHERE EXISTS (SELECT 1 FROM PC WHERE PC.IP = DETPC.IP AND PC.CODSUCURSAL = DETPC.CODSUCURSAL AND PC.CODSUCURSALCOB = @P_SUCURSALCOB) AND CODCOMPROBANTE = " & codComprobante & " " & vbCrLf &
+                  "UPDATE DETPC SET ULTIMO =  @NUMORDEN WHERE EXISTS (SELECT 1 FROM PC WHERE PC.IP = DETPC.IP AND PC.CODSUCURSAL = DETPC.CODSUCURSAL AND PC.CODSUCURSALCOB = @P_SUCURSALCOB) AND CODCOMPROBANTE = " & codComprobante & " AND CODEMPRESA = " & codEmpresa & " " & vbCrLf &
                   "SELECT @CODVENTA AS CODIGO, @NUMEROCOMPROBANTE AS NUMERO "
             cmd.CommandText = sql
             cmd.Parameters.Clear()
@@ -444,7 +444,7 @@ Partial Public Class Ventas
             MsgBox("Error" & vbCrLf & ex.Message)
             Try
                 tr.Rollback("Comprobanteventas")
-            Catch excep As SqlException
+            Catch excep As Exception
                 ' tr.Connection is Nothing once the transaction has already ended. In that case
                 ' the message is not shown here and control falls to the general message below.
                 If tr.Connection IsNot Nothing Then
