@@ -236,9 +236,12 @@ salida:
 
             Next
 
-            cmd.CommandText = sql
+            If sql <> "" Then
 
-            cmd.ExecuteNonQuery()
+                cmd.CommandText = sql
+
+                cmd.ExecuteNonQuery()
+            End If
 
             ' Removes the batch parameters so the plain-text commands that follow do not send
             ' them.
