@@ -30,6 +30,7 @@ Partial Public Class Ventas
             Return ds
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
 
         End Try
@@ -48,11 +49,13 @@ Partial Public Class Ventas
         " AND ORDEN = 1"
 
 
-        da = New SqlDataAdapter(sql, cnn)
-        ds = New DataSet
-        da.Fill(ds)
-
-        ser.Cerrar(cnn)
+        Try
+            da = New SqlDataAdapter(sql, cnn)
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
@@ -83,9 +86,12 @@ Partial Public Class Ventas
         Try
             cmd = New SqlCommand(sql, cnn)
             cmd.CommandTimeout = 5000
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             Return dr
+        Catch
+            ser.Cerrar(cnn)
+            Throw
         Finally
         End Try
 
@@ -252,6 +258,7 @@ Partial Public Class Ventas
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
 
         End Try
@@ -283,6 +290,9 @@ Partial Public Class Ventas
                 dr.Close()
                 ser.Cerrar(cnn)
             End Try
+        Catch
+            ser.Cerrar(cnn)
+            Throw
         Finally
 
         End Try
@@ -311,7 +321,8 @@ Partial Public Class Ventas
             ser.Cerrar(cnn)
             Return ds
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
 
         End Try
