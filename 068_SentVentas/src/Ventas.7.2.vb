@@ -147,7 +147,8 @@ Partial Public Class Ventas
         "ISNULL(RTRIM(CAST((SELECT RTRIM(PLA.DESPLANCUENTA) AS DESCUENTA3 FROM PLANCUENTAS PLA WHERE P.CUENTACOSTO = PLA.CODPLANCUENTA AND PLA.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESCTACOSTO, " &
         "ISNULL((SELECT ISNULL(PR.PRECIOVENTA,0) AS PRECIOVENTA FROM PRECIO PR, PRECIOPRIORIDAD PP WHERE P.CODPRODUCTO = PR.CODPRODUCTO " &
         "AND PR.CODEMPRESA = @EMPRE AND PR.CODSUCURSAL = @SUCU AND PR.CODLISTA = @TIPOLI AND PR.CODMONEDA = @MONEDAVENTA AND PR.CODPRIORIDAD = PP.CODPRIORIDAD AND PP.ORDEN = 1),0) AS PRECIOVENTA " &
-        "FROM PRODUCTOS P LEFT OUTER JOIN PRECIO PR ON PR.CODPRODUCTO = P.CODPRODUCTO LEFT OUTER JOIN TIPOLISTA TL ON PR.CODLISTA = TL.CODLISTA " &
+        "FROM PRODUCTOS P LEFT OUTER JOIN PRECIO PR ON PR.CODPRODUCTO = P.CODPRODUCTO AND PR.CODEMPRESA = @EMPRE AND PR.CODSUCURSAL = @SUCU AND PR.CODLISTA = @TIPOLI AND PR.CODMONEDA = @MONEDAVENTA " &
+        "AND PR.CODPRIORIDAD IN (SELECT PP.CODPRIORIDAD FROM PRECIOPRIORIDAD PP WHERE PP.ORDEN = 1) LEFT OUTER JOIN TIPOLISTA TL ON TL.CODLISTA = @TIPOLI " &
         "WHERE P.CODPRODUCTO = " & codigo_de_producto & " AND P.CODEMPRESA = " & codigo_empresa & ""
 
         da = New SqlDataAdapter(sql, cnn)
@@ -179,7 +180,7 @@ Partial Public Class Ventas
             Return dr
 
         Catch ex As Exception
-
+            Throw
         Finally
 
         End Try
@@ -212,6 +213,7 @@ Partial Public Class Ventas
             dr = cmd.ExecuteReader
             Return dr
         Catch ex As Exception
+            Throw
         Finally
         End Try
 
@@ -234,6 +236,7 @@ Partial Public Class Ventas
             ser.Cerrar(cnn)
             Return ds
         Catch Ex As Exception
+            ser.Cerrar(cnn)
             MsgBox(Ex.ToString)
         End Try
 
