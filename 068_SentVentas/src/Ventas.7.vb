@@ -104,8 +104,8 @@ Partial Public Class Ventas
         Me.dtProducto.Rows.Clear()
         sql = ""
         ' The inner join on DESCUENTOPRODUCTO means a product with no matching discount row
-        ' returns an empty table. Errors are swallowed, so an empty result can also mean a failed
-        ' query.
+        ' returns an empty table. A query error reaches the caller after the connection is
+        ' closed.
         sql = "SELECT RTRIM(DESPRODUCTO) AS DESPRODUCTO, CODMONEDA," &
               " PORCENTAJEDESCUENTO, COSTOANTERIOR," &
               " ULTIMOCOSTO, ISNULL(COSTOPP, 0) AS COSTOPP, I.PORCENTAJEIVA, I.COHEFICIENTE" &
@@ -120,6 +120,7 @@ Partial Public Class Ventas
             da.Fill(dtProducto)
 
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -133,7 +134,7 @@ Partial Public Class Ventas
         Me.dtPrecio.Rows.Clear()
         sql = ""
 
-        ' In both branches the rows are filtered by product and company only. The result holds one
+        ' The rows are filtered by product and company, and by branch when one is given. The result holds one
         ' row per client type and priority as stored in PRECIO.
         If codigo_sucursal <> 0 Then 'se agregaron sucursales
 
@@ -141,7 +142,8 @@ Partial Public Class Ventas
                   " SET @EMPRE = " & codigo_empresa & " SET @SUCU = " & codigo_sucursal &
                   " SELECT PR.CODPRODUCTO, PR.CODTIPOCLIENTE, PR.CODPRIORIDAD, PR.CODMONEDA," &
                   " ISNULL(PR.PRECIOVENTA,0) AS PRECIOVENTA" &
-                  " FROM PRECIO PR WHERE PR.CODPRODUCTO = " & codigo_de_producto & " AND PR.CODEMPRESA = @EMPRE "
+                  " FROM PRECIO PR WHERE PR.CODPRODUCTO = " & codigo_de_producto & " AND PR.CODEMPRESA = @EMPRE " &
+                  " AND PR.CODSUCURSAL = @SUCU "
 
         Else
 
@@ -382,7 +384,7 @@ Partial Public Class Ventas
             da.Fill(dtDescripcion)
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
 
         Finally
             ser.Cerrar(sqlc)
@@ -417,7 +419,7 @@ Partial Public Class Ventas
             da.Fill(dtDetalle)
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -448,7 +450,7 @@ Partial Public Class Ventas
             da.Fill(dtTarjeta)
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(cnn)
         End Try
@@ -487,7 +489,7 @@ Partial Public Class Ventas
             da.Fill(dtCheque)
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(cnn)
         End Try
@@ -514,7 +516,7 @@ Partial Public Class Ventas
             da.Fill(dtNotaCredito)
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(cnn)
         End Try
@@ -548,12 +550,12 @@ Partial Public Class Ventas
             cmd.Connection = sqlc
             cmd.CommandText = sql
             da = New SqlDataAdapter(cmd)
-            ' Errors are swallowed here, as in the other payment readers, so a failed query
-            ' returns an empty table.
+            ' As in the other payment readers, a query error is shown and the table comes
+            ' back empty.
             da.Fill(dtFormaCobro)
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
