@@ -130,7 +130,7 @@ Partial Public Class Ventas
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(cnn)
         End Try
 
@@ -198,7 +198,7 @@ Partial Public Class Ventas
                 ser.Cerrar(cnn)
             End Try
         Finally
-
+            If cnn IsNot Nothing AndAlso cnn.State <> ConnectionState.Closed Then ser.Cerrar(cnn)
         End Try
     End Function
 
@@ -227,7 +227,9 @@ Partial Public Class Ventas
             da.Fill(ds)
             ser.Cerrar(cnn)
             Return ds
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
         End Try
     End Function
