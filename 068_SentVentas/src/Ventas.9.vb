@@ -186,7 +186,7 @@ Partial Public Class Ventas
             "INNER JOIN USUARIO U ON U.CODUSUARIO = P.CODUSUARIO " & _
             "WHERE P.CODPEDIDO = " & codPedido
 
-        ' Errors are swallowed, so a failed query returns the table emptied by Rows.Clear above.
+        ' Errors are shown, and the table emptied by Rows.Clear above is returned.
         Try
 
             cmd.Connection = sqlc
@@ -194,6 +194,7 @@ Partial Public Class Ventas
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -221,6 +222,7 @@ Partial Public Class Ventas
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtDetalle)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -230,7 +232,7 @@ Partial Public Class Ventas
     Public Function DsRecorrerTarjeta(ByVal CodigoIngreso As Long) As DataTable
         cnn = New SqlConnection
         cnn = ser.Abrir()
-        ' Cleared and refilled on each call. After an error the emptied table is returned.
+        ' Cleared and refilled on each call. An error is shown and the emptied table is returned.
         dtTarjeta.Rows.Clear()
         sql = ""
         sql = " SELECT CT.CODFORMACOBRO AS LINEA, CT.CODTARJETA AS CODTARJETA, " & _
@@ -246,6 +248,7 @@ Partial Public Class Ventas
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtTarjeta)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(cnn)
         End Try
@@ -270,12 +273,13 @@ Partial Public Class Ventas
             " LEFT OUTER JOIN ESTADOCHEQUE CHE ON CHE.CODESTADO = C.CODESTADO" & _
             " WHERE C.CODINGRESO = " & CodigoIngreso & " ORDER BY CODFORMACOBRO "
         Try
-            ' Errors are swallowed, so a failed query returns an empty table.
+            ' Errors are shown, and an empty table is returned.
             cmd.Connection = cnn
             cmd.CommandText = sql
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtCheque)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(cnn)
         End Try
@@ -295,6 +299,7 @@ Partial Public Class Ventas
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtNotaCredito)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(cnn)
         End Try
@@ -318,13 +323,14 @@ Partial Public Class Ventas
             " LEFT OUTER JOIN CAJA C ON C.NUMCAJA = CI.NUMCAJA " & _
             " WHERE FC.CODINGRESO = " & CodigoIngreso & " ORDER BY CODFORMACOBRO "
 
-        ' As in the other readers, a failure returns the table emptied by Rows.Clear.
+        ' As in the other readers, a failure is shown and the table emptied by Rows.Clear is returned.
         Try
             cmd.Connection = sqlc
             cmd.CommandText = sql
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtFormaCobro)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
