@@ -88,15 +88,15 @@ Partial Public Class Ventas
         End If
 
         Dim cmd As New SqlCommand
-        ser = New BD.ABD
-        cnn = New SqlConnection
-        cnn = ser.Abrir
-        costo_promedio = 0
         'verifica si el cliente profesional es indefinido
         If CDbl(codClienteprofesional) = 0 Then
             ' CDbl throws on non-numeric text. "0" is sent to the database as DBNull further down.
             codClienteprofesional = "NULL"
         End If
+        ser = New BD.ABD
+        cnn = New SqlConnection
+        cnn = ser.Abrir
+        costo_promedio = 0
 
         b = Now
         strFecha = b.ToString(formato)
@@ -130,16 +130,16 @@ Partial Public Class Ventas
             sql &= "@NROTIMBRADO AS CHAR(3) " & vbCrLf
             sql &= "SET @NUMSUCURSAL = @PNUMSUCURSAL" & vbCrLf
             ' CODVENTA is MAX+1 over the whole VENTAS table, read inside this transaction.
-            sql &= "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS) "
+            sql &= "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)) "
             sql &= "SET @CONDICION = 10 " & vbCrLf
             sql &= "SET @NROTIMBRADO = @PNROTIMBRADO " & vbCrLf
-            ' ISNULL only covers a DETPC row whose ULTIMO is null; that case starts the sequence
+            ' A missing DETPC row or a DETPC row whose ULTIMO is null starts the sequence
             ' at 1.
-            sql &= "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D " & vbCrLf
+            sql &= "SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D " & vbCrLf
             sql &= "WHERE D.CODEMPRESA = " & codEmpresa & " " & vbCrLf
             sql &= "AND D.CODSUCURSAL = " & codSucursal & " " & vbCrLf
             sql &= "AND D.IP = @PIP " & vbCrLf
-            sql &= "AND D.CODCOMPROBANTE = " & codCompro & ") " & vbCrLf
+            sql &= "AND D.CODCOMPROBANTE = " & codCompro & "), 1) " & vbCrLf
             sql &= "WHILE @CONDICION = 10 " & vbCrLf
             sql &= "	BEGIN " & vbCrLf
             ' The number is branch (3) + timbrado (3) + order padded to 6 digits. For example
