@@ -12,6 +12,8 @@ Partial Public Class Inventario
         cnn = New SqlConnection
         cmd2 = New SqlCommand
         cnn = ser.Abrir
+        Dim serTran As ABD = ser
+        Dim cnnTran As SqlConnection = cnn
         Dim mitran As SqlTransaction
         ' All writes run on cmd2 in this one transaction, so the difference rows, the stock reset,
         ' the cost stamps and the closing of the counts commit or roll back together.
@@ -110,10 +112,11 @@ Partial Public Class Inventario
                 End While
 
             Catch ex As Exception
-                ' Errors here are shown and not rethrown, so the stock update below still runs.
+                ' Errors here are shown and rethrown, so the whole close is rolled back.
                 MsgBox(ex.ToString())
+                Throw
             Finally
-                dr.Close()
+                If dr IsNot Nothing Then dr.Close()
                 ser1.Cerrar(cnn1)
             End Try
             'FIN DE CABECERA DE INVENTARIO
@@ -251,6 +254,7 @@ Partial Public Class Inventario
             CierreInventarioGeneral = 1
         Finally
             ser.Cerrar(cnn)
+            If cnnTran IsNot cnn Then serTran.Cerrar(cnnTran)
         End Try
 
 
