@@ -10,6 +10,8 @@ Partial Public Class Inventario
     Public Function CierreInventarioParcial(ByVal codigo_usuario As Long, ByVal codigo_empresa As Long, ByVal codigo_sucursal As Integer, ByVal fecha As String, ByVal pendientes As Boolean) As Long
         Dim dr1 As SqlClient.SqlDataReader
         Dim tran As SqlClient.SqlTransaction
+        Dim cnnParcial As SqlClient.SqlConnection = Nothing
+        Dim cnnCabecera As SqlClient.SqlConnection = Nothing
         ser1 = New BD.ABD
         cnn1 = New SqlClient.SqlConnection
         cmd1 = New SqlClient.SqlCommand
@@ -148,6 +150,7 @@ Partial Public Class Inventario
                 ' The stock step uses this reader, which only includes headers with ESTADO = 0.
                 ' The difference rows above use ESTADO <> 1.
                 dr1 = LeerInventarioParcial(codigo_empresa, codigo_sucursal, fecha)
+                cnnParcial = cnn
 
                 If sql <> "" Then
                     cmd1.CommandText = sql
@@ -155,9 +158,10 @@ Partial Public Class Inventario
                 End If
 
             Catch ex As Exception
-                ' Errors while recording differences only show a message and are not rethrown, so
-                ' the stock update below still runs in the same transaction.
+                ' Errors while recording differences show a message and are rethrown, so the
+                ' transaction is rolled back and the stock update below does not run.
                 MsgBox(ex.ToString())
+                Throw
             Finally
 
             End Try
@@ -276,6 +280,7 @@ Partial Public Class Inventario
                 ' Headers are marked closed only after every product's stock has been written, so
                 ' a failure earlier leaves them open after rollback.
                 Dim drCabecera As SqlClient.SqlDataReader = LeerInventarioParcialCabecera(codigo_empresa, codigo_sucursal)
+                cnnCabecera = cnn
 
                 While drCabecera.Read
                     sql = "UPDATE INVENTARIO SET ESTADO = 1 WHERE CODINVENTARIO = " & drCabecera.Item("codinventario") & " "
@@ -303,6 +308,9 @@ Partial Public Class Inventario
             Return 1
         Finally
             ser.Cerrar(cnn1)
+            If dr1 IsNot Nothing Then dr1.Close()
+            If cnnParcial IsNot Nothing Then cnnParcial.Close()
+            If cnnCabecera IsNot Nothing Then cnnCabecera.Close()
 
         End Try
     End Function
@@ -427,8 +435,8 @@ Partial Public Class Inventario
                    " TIPOINVENTARIO = 1 "
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            ' CommandTimeout is in seconds, so 10 * 60 * 1000 is 600000 seconds.
-            cmd.CommandTimeout = 10 * 60 * 1000
+            ' CommandTimeout is in seconds, so 10 * 60 is 600 seconds (10 minutes).
+            cmd.CommandTimeout = 10 * 60
             dr = cmd.ExecuteReader()
             Return dr
         Finally
