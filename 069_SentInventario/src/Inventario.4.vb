@@ -207,7 +207,11 @@ Partial Public Class Inventario
 
                     Dim costoprom As Decimal
                     Dim diferenciams As String
-                    costoprom = dt.Rows(y).Item("COSTOPPALCIERRE")
+                    If IsDBNull(dt.Rows(y).Item("COSTOPPALCIERRE")) = True Then
+                        costoprom = 0
+                    Else
+                        costoprom = dt.Rows(y).Item("COSTOPPALCIERRE")
+                    End If
 
                     diferencia1 = cantencontrada - (stockactual1 + pendientes1)
                     ' Cost of the difference at the closing average cost, e.g. -4 units at 2,50
@@ -256,7 +260,7 @@ Partial Public Class Inventario
                             " SET ULTIMO =  @NUMERO " & vbCrLf & _
                             " WHERE IP = @IPMAQUINA AND " & vbCrLf & _
                             " CODEMPRESA = " & codigo_empresa & " AND " & vbCrLf & _
-                            " CODSUCURSAL = " & codigo_sucursal & " AND " & vbCrLf & _
+                            " CODSUCURSAL = " & Sucursal & " AND " & vbCrLf & _
                             " CODCOMPROBANTE = @CODCOMPROBANTE " & vbCrLf
                         End If
                         ' Each detail refers to @CODAJUSTE, so the whole text must run as one
@@ -306,7 +310,7 @@ Partial Public Class Inventario
                             "UPDATE DETPC SET ULTIMO =  @NUMERO " & vbCrLf & _
                             " WHERE IP = @IPMAQUINA AND " & vbCrLf & _
                             " CODEMPRESA = " & codigo_empresa & " AND " & vbCrLf & _
-                            " CODSUCURSAL = " & codigo_sucursal & " AND " & vbCrLf & _
+                            " CODSUCURSAL = " & Sucursal & " AND " & vbCrLf & _
                             " CODCOMPROBANTE = @CODCOMPROBANTE " & vbCrLf
                         End If
                         jAutomatico = jAutomatico & _
@@ -325,9 +329,10 @@ Partial Public Class Inventario
                 Next
 
             Catch ex As Exception
-                ' The error is shown but not rethrown, so the method goes on to run whatever
-                ' adjustment text was built before it.
+                ' The error is shown and rethrown, so the outer handler rolls back whatever
+                ' was run before it.
                 MsgBox(ex.ToString)
+                Throw
             Finally
                 ' cnn1 is closed here and opened again for every product in the stock loop below.
                 ser1.Cerrar(cnn1)
@@ -390,7 +395,7 @@ Partial Public Class Inventario
                     End If
                     cant_inventariado = cant_inventariado.Replace(".", "")
                     cant_inventariado = cant_inventariado.Replace(",", ".")
-                    costopp = drInv("costoppalcierre")
+                    costopp = If(IsDBNull(drInv("costoppalcierre")), "0", drInv("costoppalcierre"))
                     costopp = costopp.Replace(".", "")
                     costopp = costopp.Replace(",", ".")
 
@@ -471,9 +476,10 @@ Partial Public Class Inventario
             Try
                 MsgBox(ex.ToString)
                 ' The name matches the one given in BeginTransaction, so the whole transaction is
-                ' rolled back. A SqlException here, e.g. when the transaction has already ended,
-                ' is caught and the result is still 1.
+                ' rolled back. A SqlException or InvalidOperationException here, e.g. when the
+                ' transaction has already ended, is caught and the result is still 1.
                 tr.Rollback("CierreInventario")
+            Catch ex3 As InvalidOperationException
             Catch ex2 As SqlException
                 If tr.Connection IsNot Nothing Then
                     CierreInventarioParcialConAjustes = 1
