@@ -201,13 +201,21 @@ Partial Public Class Inventario
                         cmd2.CommandText = sql
                         cmd2.ExecuteNonQuery()
                         cmd2.CommandTimeout = 30000
-                        costoAjuste = costoAjuste + (dt * costo)
+                        costoAjuste = costoAjuste + (dt * CDec(dr.Item("COSTOPPALCIERRE")))
                         dt2 = dt2 + 1
                     End If
 
                 End While
+                If dt2 > 1 Then
+                    costoTotal = costoAjuste.ToString
+                    costoTotal = costoTotal.Replace(".", "")
+                    costoTotal = costoTotal.Replace(",", ".")
+                    cmd2.CommandText = " UPDATE AJUSTE SET TOTALCOSTOAJUSTE = " & costoTotal & " WHERE CODAJUSTE = " & codigo_ajuste & " "
+                    cmd2.ExecuteNonQuery()
+                End If
             Catch t As Exception
                 MsgBox(t.ToString)
+                Throw
             Finally
                 dr.Close()
                 ser1.Cerrar(cnn1)
@@ -325,9 +333,17 @@ Partial Public Class Inventario
                         dt2 = dt2 + 1
                     End If
                 End While
+                If dt2 > 1 Then
+                    costoTotal = costoAjuste.ToString
+                    costoTotal = costoTotal.Replace(".", "")
+                    costoTotal = costoTotal.Replace(",", ".")
+                    cmd2.CommandText = " UPDATE AJUSTE SET TOTALCOSTOAJUSTE = " & costoTotal & " WHERE CODAJUSTE = " & codigo_ajuste & " "
+                    cmd2.ExecuteNonQuery()
+                End If
 
             Catch t As Exception
                 MsgBox(t.ToString)
+                Throw
             Finally
                 dr.Close()
                 ser1.Cerrar(cnn1)
