@@ -49,7 +49,7 @@ Partial Public Class Inventario
                 & " WHERE(VD.CODPRODUCTO = ID.CODPRODUCTO And V.CODEMPRESA = " & codigo_empresa & ") " _
                 & " AND VD.CODVENTA = V.CODVENTA AND V.ESTADO = 0 AND V.CODSUCURSAL = " & codigo_sucursal & "), 0) " _
                 & " - ISNULL((SELECT SUM (VD.CANTIDAD) AS ENTREGADATOTAL FROM VENTASENTREGA VD, ventas V WHERE VD.CODPRODUCTO = " _
-                & " ID.CODPRODUCTO  AND V.CODVENTA=VD.CODVENTA AND V.CODEMPRESA = " & codigo_empresa & " AND V.CODSUCURSAL = " & codigo_sucursal & "),0)  AS PENDIENTE, " _
+                & " ID.CODPRODUCTO  AND V.CODVENTA=VD.CODVENTA AND V.ESTADO = 0 AND V.CODEMPRESA = " & codigo_empresa & " AND V.CODSUCURSAL = " & codigo_sucursal & "),0)  AS PENDIENTE, " _
                 & " max(p.costopp)  AS COSTOPPALCIERRE" _
                 & " FROM INVENTARIO I INNER JOIN INVENTARIODETALLE ID ON I.CODINVENTARIO = ID.CODINVENTARIO INNER JOIN PRODUCTOS P ON ID.CODPRODUCTO = P.CODPRODUCTO" _
                 & " WHERE I.ESTADO <> 1 AND I.TIPOINVENTARIO = 0 AND I.CODSUCURSAL = " & codigo_sucursal & " AND I.CODEMPRESA = " & codigo_empresa _
@@ -162,6 +162,7 @@ Partial Public Class Inventario
 
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Throw
             Finally
 
             End Try
