@@ -129,8 +129,10 @@ Partial Public Class Inventario
             "           END " & vbNewLine &
             "           ELSE " & vbNewLine &
             "           BEGIN " & vbNewLine &
-            "               UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + ((CANTIDAD - @CANTIDAD)* -1), " & vbNewLine &
-            "               STOCKINICIAL = CANTIDAD + ((CANTIDAD - @CANTIDAD)* -1), " & vbNewLine &
+            "               SET @CANTIDADENCONTRADA = (SELECT SUM(D2.CANTIDAD) FROM INVENTARIODETALLE D2 INNER JOIN INVENTARIO I2 ON D2.CODINVENTARIO = I2.CODINVENTARIO " & vbNewLine &
+            "               WHERE I2.ESTADO = 0 AND I2.TIPOINVENTARIO = @TIPOINVENTARIO AND I2.CODSUCURSAL = @CODSUCURSAL AND D2.CODPRODUCTO = @CODPRODUCTO) " & vbNewLine &
+            "               UPDATE PRODUCTOSUCURSAL SET CANTIDAD = CANTIDAD + ((CANTIDAD - @CANTIDADENCONTRADA)* -1), " & vbNewLine &
+            "               STOCKINICIAL = CANTIDAD + ((CANTIDAD - @CANTIDADENCONTRADA)* -1), " & vbNewLine &
             "               ULTIMOINVENTARIO = @FECHACIERRE , FECGRA = GETDATE() " & vbNewLine &
             "               WHERE CODSUCURSAL = @CODSUCURSAL AND CODPRODUCTO = @CODPRODUCTO " & vbNewLine &
             "           END " & vbNewLine &
