@@ -75,7 +75,7 @@ Partial Public Class Inventario
             ' NULL, so @NUMERO is NULL and the UPDATE changes no row.
             sql = "DECLARE @NUMERO NUMERIC(9), " & vbCrLf & _
             "@codinventario NUMERIC(9) " & vbCrLf & _
-            "SET @codinventario = (SELECT ISNULL(MAX(codinventario),0)+1 FROM INVENTARIO) " & vbCrLf & _
+            "SET @codinventario = (SELECT ISNULL(MAX(codinventario),0)+1 FROM INVENTARIO WITH (UPDLOCK, HOLDLOCK)) " & vbCrLf & _
             "SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & codigo_empresa & " AND D.CODSUCURSAL = " & codigo_sucursal & " " & vbCrLf & _
             "AND D.IP = @IP AND D.CODCOMPROBANTE = " & codigo_comprobante & ") INSERT INTO INVENTARIO(CODINVENTARIO, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, NUMINVENTARIO, FECHAINVENTARIO, TIPOINVENTARIO, ESTADO, COTIZACION1, COTIZACION2, FECGRA) VALUES (@codinventario, " & codigo_moneda & ", " & codigo_usuario & ", " & codigo_empresa & ", " & codigo_sucursal & ", " & codigo_comprobante & ", @NUMINVENTARIO, @FECHAINVENTARIO, @TIPOINVENTARIO, @ESTADO, @COTIZACION1, @COTIZACION2, '" & strFecha & "') " & _
             "UPDATE DETPC SET ULTIMO =  @NUMERO WHERE IP = @IP AND CODEMPRESA = " & codigo_empresa & " AND CODSUCURSAL = " & codigo_sucursal & " AND CODCOMPROBANTE = " & codigo_comprobante & " SELECT @codinventario AS CODIGO "
