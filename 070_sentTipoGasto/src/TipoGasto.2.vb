@@ -325,13 +325,14 @@ Public Class TipoGasto
             ' saved before it.
             For fila = 0 To Detalle.Rows.Count - 1
                 sql = ""
-                ' The lookup matches the detail number within the company, not within
-                ' Codigo_De_TipoGasto, so a number already used under another expense type sends
+                ' The lookup matches the detail number within the company and within
+                ' Codigo_De_TipoGasto, so only a number already used under this expense type sends
                 ' this row to the UPDATE branch.
                 sql = "SELECT MAX(CODTIPOGASTODET) AS maximo " & _
                     "FROM TIPOGASTODET " & _
                     "WHERE NUMTIPOGASTODET = @Codigo " & _
-                    "AND CODEMPRESA = " & Codigo_De_Empresa & " "
+                    "AND CODEMPRESA = " & Codigo_De_Empresa & " " & _
+                    "AND CODTIPOGASTO = " & Codigo_De_TipoGasto & " "
 
                 Try
                     '  Funcion para obtener el ultimo codigo
@@ -496,8 +497,8 @@ Public Class TipoGasto
 
     ''' <summary>
     ''' The returned reader keeps cnn open. The caller owns it and must close it.
-    ''' CommandBehavior.CloseConnection is not passed, so closing the reader alone leaves the
-    ''' connection open.
+    ''' CommandBehavior.CloseConnection is passed, so closing the reader also closes the
+    ''' connection.
     ''' </summary>
     Public Function DescripcionDet(ByVal Codigo_De_TipoGasto As Integer) As SqlClient.SqlDataReader
         cnn = New SqlClient.SqlConnection
@@ -513,7 +514,7 @@ Public Class TipoGasto
             " FROM TIPOGASTODET T WHERE CODTIPOGASTO = " & Codigo_De_TipoGasto
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader()
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
         End Try
