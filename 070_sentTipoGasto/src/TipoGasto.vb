@@ -238,7 +238,7 @@ Public Class TipoGasto
             cmmCmd.Parameters.AddWithValue("@DesTipoGastoDet", If(DesTipoGastoDet, ""))
             cmmCmd.ExecuteNonQuery()
             myTrans.Commit()
-            Return CodTipoGasto
+            Return CodTipoGastoDet
         Catch ex As Exception
             Try
                 myTrans.Rollback("TipoGastoDetInsertar")
@@ -313,7 +313,8 @@ Public Class TipoGasto
                 ' The lookup runs inside the transaction, so it sees rows inserted earlier in this
                 ' loop.
                 sql = "SELECT MAX(CODTIPOGASTODET) AS maximo FROM TIPOGASTODET " & _
-                        "WHERE NUMTIPOGASTODET = @Codigo AND CODEMPRESA = " & Codigo_De_Empresa & " "
+                        "WHERE NUMTIPOGASTODET = @Codigo AND CODEMPRESA = " & Codigo_De_Empresa & _
+                        " AND CODTIPOGASTO = " & Codigo_De_TipoGasto & " "
                 Try
                     cmd = New SqlCommand(sql, cnn)
                     cmd.Transaction = myTrans
@@ -475,7 +476,7 @@ Public Class TipoGasto
               " FROM TIPOGASTODET T WHERE CODTIPOGASTO = " & Codigo_De_TipoGasto
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
         End Try
