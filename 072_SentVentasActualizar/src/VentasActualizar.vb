@@ -303,6 +303,7 @@ Public Class VentasActualizar
             Actualizar = 0
         Finally
             ser.Cerrar(cnn)
+            ser2.Cerrar(cnn2)
         End Try
     End Function
 
@@ -378,7 +379,7 @@ Public Class VentasActualizar
 
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
 
@@ -399,7 +400,7 @@ Public Class VentasActualizar
 
         Try
             cmd = New SqlClient.SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Finally
 
