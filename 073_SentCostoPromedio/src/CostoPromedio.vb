@@ -38,14 +38,14 @@ Public Class CostoPromedio
         productos = dsc.Tables("Table")
         cnn = New SqlConnection
         cnn = ser.Abrir()
-        cmd = cnn.CreateCommand()
-        myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "CalculoCostoPromedio")
-        cmd.Connection = cnn
-        cmd.Transaction = myTrans
-        cmd.Parameters.AddWithValue("@fecha", fecha)
-        b = Date.Parse(Now, formato) ' TRABAJA CON DOS CIFRAS Y VA 09/01/2010 y da 01/09/2010, COMO DATE
-        strFecha = b
         Try
+            cmd = cnn.CreateCommand()
+            myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "CalculoCostoPromedio")
+            cmd.Connection = cnn
+            cmd.Transaction = myTrans
+            cmd.Parameters.AddWithValue("@fecha", fecha)
+            b = Date.Parse(Now, formato) ' TRABAJA CON DOS CIFRAS Y VA 09/01/2010 y da 01/09/2010, COMO DATE
+            strFecha = b
 
 
             Dim i As Integer
@@ -91,10 +91,13 @@ Public Class CostoPromedio
         sql = "select P.CODPRODUCTO from PRODUCTOS P, FAMILIA F, LINEA L, RUBRO R " & _
         "where P.CODEMPRESA = " & codigo_empresa & " AND P.CODFAMILIA=F.CODFAMILIA AND P.CODLINEA=L.CODLINEA AND P.CODRUBRO=R.CODRUBRO "
         sql += condiciones
-        da = New SqlDataAdapter(sql, cnn2)
-        ds = New DataSet
-        da.Fill(ds)
-        cnn2.Close()
+        Try
+            da = New SqlDataAdapter(sql, cnn2)
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            cnn2.Close()
+        End Try
         Return ds
     End Function
 
