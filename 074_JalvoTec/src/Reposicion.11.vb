@@ -64,6 +64,7 @@ Partial Public Class Reposicion
             da = New SqlDataAdapter(cmd)
             da.Fill(dtExistencia)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -96,7 +97,7 @@ Partial Public Class Reposicion
             da = New SqlDataAdapter(cmd)
             da.Fill(dtTransferencias)
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ' The command is shared across methods, so parameters are removed after each call. The
             ' queries that concatenate values do not clear parameters themselves.
@@ -136,7 +137,7 @@ Partial Public Class Reposicion
             da = New SqlDataAdapter(cmd)
             da.Fill(dtTransferencias)
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             cmd.Parameters.Clear()
             ser.Cerrar(sqlc)
@@ -233,7 +234,7 @@ Partial Public Class Reposicion
             sql = " SELECT CODPRODUCTO, CANTIDAD as CANTIDADAREPARTIR, CONVERT(VARCHAR,FECHAVCTO,103) AS FECHAVCTO   " & vbCrLf & _
                   " FROM PRODUCTOSUCURSALVENCIMIENTO " & vbCrLf & _
                   " WHERE  CODPRODUCTO = @CODPRODUCTO AND CANTIDAD > 0 AND CODSUCURSAL = 13 " & vbCrLf & _
-                  " ORDER BY CODPRODUCTO, FECHAVCTO "
+                  " ORDER BY CODPRODUCTO, CAST(FECHAVCTO AS DATE) "
         Else
             sql = "SELECT CODPRODUCTO, CANTIDAD AS CANTIDADAREPARTIR, " & "''" & " as FECHAVCTO" & vbCrLf & _
                     " FROM PRODUCTOSUCURSAL " & vbCrLf & _
@@ -281,7 +282,7 @@ Partial Public Class Reposicion
                   "INNER JOIN SUCURSAL S ON RDS.CODSUCURSAL = S.CODSUCURSAL " & vbCrLf & _
                   "INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = RDS.CODPRODUCTO" & vbCrLf & _
                   "WHERE(R.CODEMPRESA = " & codigo_empresa & " And R.CODREPOSICION = " & codreposicion & ")" & vbCrLf & _
-                  "AND RDS.TRANSFERIBLE=0 AND RDS.CODSUCURSAL<>13 AND RDS.STOCKDIAS <= O.PLAZOENTREGA AND P.CODPRODUCTO =736" & vbCrLf & _
+                  "AND RDS.TRANSFERIBLE=0 AND RDS.CODSUCURSAL<>13 AND RDS.STOCKDIAS <= O.PLAZOENTREGA" & vbCrLf & _
                   "GROUP BY RDS.CODREPOSICION,RDS.CODSUCURSAL, RDS.CODPRODUCTO" & vbCrLf & _
                   "ORDER BY RDS.CODPRODUCTO,STOCKDIAS,CANTSTOCK,RDS.CODSUCURSAL"
         Else
