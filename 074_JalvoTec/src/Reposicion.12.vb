@@ -58,11 +58,11 @@ ORDER BY STOCKDIAS,CANTSTOCK,CODSUCURSAL "
             cmd.Connection = sqlc
             cmd.CommandText = sql
             da = New SqlDataAdapter(cmd)
-            ' The Catch is empty, so a failed query returns the cleared, empty table, which looks
-            ' the same as a result with no rows.
+            ' The Catch rethrows, so a failed query does not return the cleared, empty table as a
+            ' result with no rows.
             da.Fill(dtReposicion)
         Catch ex As Exception
-
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -118,7 +118,7 @@ ORDER BY STOCKDIAS,CANTSTOCK,CODSUCURSAL"
             da = New SqlDataAdapter(cmd)
             da.Fill(dtReposicion)
         Catch ex As Exception
-
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -166,7 +166,9 @@ ORDER BY BAN,CODPRODUCTO,CODSUCURSAL,MANEJAVENC"
         Dim cod As String
         ' The code is the current maximum plus one, shared by every row this call inserts. For
         ' example, 41 gives 42. An empty result starts numbering at 1, so a valid code is never 0.
-        cod = funcion.ExecuteScalar("SELECT MAX(ISNULL(CODENVIOREPOSICION,0)) FROM ENVIOREPOSICIONCAB")
+        cmd.Parameters.Clear()
+        cmd.CommandText = "SELECT MAX(ISNULL(CODENVIOREPOSICION,0)) FROM ENVIOREPOSICIONCAB WITH (UPDLOCK, HOLDLOCK)"
+        cod = Convert.ToString(cmd.ExecuteScalar())
         If cod = "" Then
             codigo = 1
         Else
@@ -247,7 +249,9 @@ VALUES (" + codigo.ToString + "," + codReposicion.ToString + ", @CodSucursal,@Co
         cmd.Transaction = myTrans
         Dim codigo As Long
         Dim cod As String
-        cod = funcion.ExecuteScalar("SELECT MAX(ISNULL(CODENVIOREPOSICION,0)) FROM ENVIOREPOSICION")
+        cmd.Parameters.Clear()
+        cmd.CommandText = "SELECT MAX(ISNULL(CODENVIOREPOSICION,0)) FROM ENVIOREPOSICION WITH (UPDLOCK, HOLDLOCK)"
+        cod = Convert.ToString(cmd.ExecuteScalar())
         If cod = "" Then
             codigo = 1
         Else
