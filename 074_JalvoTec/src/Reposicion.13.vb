@@ -55,14 +55,13 @@ Partial Public Class Reposicion
               " SELECT CODPRODUCTO " & vbCrLf & _
               " FROM TEM3 " & vbCrLf & _
               " WHERE TRASNFERIBLE=0 AND ABS(CANTEXC)>0 "
-        ' Any error is caught and dropped, so the caller gets whatever rows were filled, possibly
-        ' none.
+        ' Any error is shown, and the caller gets whatever rows were filled, possibly none.
         Try
             cmd.CommandText = sql
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDetalle)
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -95,8 +94,10 @@ Partial Public Class Reposicion
 
             Next
 
-            cmd.CommandText = sql
-            cmd.ExecuteNonQuery()
+            If sql <> "" Then
+                cmd.CommandText = sql
+                cmd.ExecuteNonQuery()
+            End If
 
             myTrans.Commit()
             Return True
