@@ -27,9 +27,9 @@ Partial Public Class Reposicion
             ' then steps past numbers an existing replenishment of this type already holds: with
             ' ULTIMO 41 and 42 taken, the number is 43.
             sql = "DECLARE @EXISTE INTEGER, @CONDICION INTEGER, @NUMEROCOMPROBANTE INTEGER, @NUMORDEN INTEGER, @CODIGO AS NUMERIC(18) " & _
-                  "SET @CODIGO = (SELECT ISNULL(MAX(CODREPOSICION), 0) + 1 FROM REPOSICION) SET @CONDICION = 10 SET @NUMORDEN = " & _
+                  "SET @CODIGO = (SELECT ISNULL(MAX(CODREPOSICION), 0) + 1 FROM REPOSICION WITH (UPDLOCK, HOLDLOCK)) SET @CONDICION = 10 SET @NUMORDEN = ISNULL(" & _
                   "(SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & CodEmpresa & " AND D.CODSUCURSAL = " & SucursalDestino & _
-                  " AND D.IP = @IP AND D.CODCOMPROBANTE = " & TipoComprobante & ") " & _
+                  " AND D.IP = @IP AND D.CODCOMPROBANTE = " & TipoComprobante & "), 1) " & _
                   "WHILE @CONDICION = 10 " & _
                   "BEGIN " & _
                   "SELECT @EXISTE=ISNULL(MAX(CODREPOSICION),0) FROM REPOSICION " & _
