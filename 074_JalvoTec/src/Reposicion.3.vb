@@ -82,9 +82,10 @@ Partial Public Class Reposicion
             Try
                 myTrans.Rollback("ModificarReposicion")
             Catch ex2 As SqlException
-                ' If the rollback fails while the connection remains, the method returns False
-                ' without showing the message.
+                ' If the rollback fails while the connection remains, the method shows both
+                ' messages and returns False.
                 If myTrans.Connection IsNot Nothing Then
+                    MsgBox("Error" & vbCrLf & ex.Message & vbCrLf & ex2.Message)
                     Return False
                 End If
             End Try
