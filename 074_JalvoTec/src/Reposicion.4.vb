@@ -24,12 +24,12 @@ Partial Public Class Reposicion
                       & "SET @CODIGO = (SELECT ISNULL(MAX(CODREPOSICION), 0) + 1 " _
                       & "FROM ORDENREPOSICION) " _
                       & "SET @CONDICION = 10 " _
-                      & "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " _
+                      & "SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " _
                       & "WHERE D.CODEMPRESA = " & CodEmpresa _
                       & " AND D.CODSUCURSAL = " & SucursalDestino _
                       & " AND D.IP = @IP" _
                       & " AND D.CODCOMPROBANTE = " & TipoComprobante _
-                      & ") " _
+                      & "), 1) " _
                       & "WHILE @CONDICION = 10 " _
                       & "	BEGIN " _
                       & "		SELECT @EXISTE=ISNULL(MAX(CODREPOSICION),0) FROM ORDENREPOSICION " _
@@ -581,7 +581,7 @@ Partial Public Class Reposicion
                    & dt2.Rows(x).Item("LINEA") & ", " _
                    & transferible & ",  '" _
                    & dt2.Rows(x).Item("FechaVcto") & "', '" _
-                   & dt2.Rows(x).Item("Lote") & "' ) "
+                   & dt2.Rows(x).Item("Lote").ToString().Replace("'", "''") & "' ) "
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
             Next
