@@ -33,9 +33,9 @@ Partial Public Class Reposicion
             ' is 44.
             sql += "DECLARE @EXISTE INTEGER, @CONDICION INTEGER, @NUMEROCOMPROBANTE INTEGER, @NUMORDEN INTEGER, " _
             + "@CODIGO AS NUMERIC(18) " _
-            + "SET @CODIGO = (SELECT ISNULL(MAX(CODREPOSICION), 0) + 1 FROM ORDENREPOSICION) " _
+            + "SET @CODIGO = (SELECT ISNULL(MAX(CODREPOSICION), 0) + 1 FROM ORDENREPOSICION WITH (UPDLOCK, HOLDLOCK)) " _
             + "SET @CONDICION = 10 " _
-            + "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & CodEmpresa & " AND D.CODSUCURSAL = " & SucursalDestino & " AND D.IP = @PIP AND D.CODCOMPROBANTE = " & TipoComprobante & ") WHILE @CONDICION = 10 " _
+            + "SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & CodEmpresa & " AND D.CODSUCURSAL = " & SucursalDestino & " AND D.IP = @PIP AND D.CODCOMPROBANTE = " & TipoComprobante & "), 1) WHILE @CONDICION = 10 " _
                 + vbTab + "BEGIN " _
                 + vbTab + vbTab + "SELECT @EXISTE=ISNULL(MAX(CODREPOSICION),0) FROM ORDENREPOSICION" _
                 + "        WHERE NUMREPOSICION = @NUMORDEN AND CODCOMPROBANTE = " & TipoComprobante & " AND CODSUCURSAL = " & SucursalDestino & " " _
@@ -345,11 +345,15 @@ Partial Public Class Reposicion
             ' The error is shown to the user before the rollback is attempted.
             MsgBox(ex.ToString)
             Try
+                If dr IsNot Nothing AndAlso Not dr.IsClosed Then
+                    dr.Close()
+                End If
                 Me.myTrans.Rollback("InsertarOrdenReposicion")
 
-            Catch ex2 As SqlClient.SqlException
-                ' An SqlException raised by the rollback itself is swallowed. The method returns 0
-                ' either way.
+            Catch ex2 As Exception
+                ' An exception raised by the rollback itself is shown and not rethrown. The method
+                ' returns 0 either way.
+                MsgBox(ex2.ToString)
                 If Me.myTrans.Connection IsNot Nothing Then
                     InsertarReposicion = 0
                 End If
