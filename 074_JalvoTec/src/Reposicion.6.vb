@@ -40,8 +40,8 @@ Partial Public Class Reposicion
             sql = "DECLARE @EXISTE INTEGER, @CONDICION INTEGER, @NUMEROCOMPROBANTE INTEGER, @NUMORDEN INTEGER, @CODIGO AS NUMERIC(18) " & _
             "SET @CODIGO = (SELECT ISNULL(MAX(CODREPOSICION), 0) + 1 FROM ORDENREPOSICION) " & _
             "SET @CONDICION = 10 " & _
-            "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & CodEmpresa & _
-            " AND D.CODSUCURSAL = " & SucursalDestino & " AND D.IP = @PIP AND D.CODCOMPROBANTE = " & TipoComprobante & ") " & _
+            "SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & CodEmpresa & _
+            " AND D.CODSUCURSAL = " & SucursalDestino & " AND D.IP = @PIP AND D.CODCOMPROBANTE = " & TipoComprobante & "), 1) " & _
             "WHILE @CONDICION = 10 " & _
             "	BEGIN " & _
             "		SELECT @EXISTE=ISNULL(MAX(CODREPOSICION),0) FROM ORDENREPOSICION " & _
@@ -107,7 +107,7 @@ Partial Public Class Reposicion
 
                 sql = "INSERT INTO ORDENREPOSICIONDETALLE(CODREPOSICION, CODPRODUCTO, CANTSTOCK,STOCKDIAS, " & _
                 "CANTIDADVENTA, PROMCANTIDADVENTA, CANTPEDIDO, COSTOPROMEDIO, COSTOULTIMO, LINEANUMERO, MANEJAVENC) " & _
-                "VALUES (" & CodigoDevuelto & ", " & detalleReposicionPos.Rows(i).Item("CodProducto") & ", " & StockCadena & " , " & StockDias & " ," & VentaTotal & ", " & VentaPromedio & ", " & cantidad & "," & Costo_promedio & ", " & Costo & ", " & i & ", " & manejaVenc & ") "
+                "VALUES (" & CodigoDevuelto & ", " & detalleReposicionPos.Rows(i).Item("CodProducto") & ", " & StockCadena & " , " & StockDias & " ," & VentaTotal & ", " & VentaPromedio & ", " & Decimal.Parse(cantidad, System.Globalization.CultureInfo.InvariantCulture).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & Costo_promedio & ", " & Costo & ", " & i & ", " & manejaVenc & ") "
 
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
@@ -155,7 +155,7 @@ Partial Public Class Reposicion
 
                 sql = "INSERT INTO ORDENREPOSICIONDETALLE(CODREPOSICION, CODPRODUCTO, CANTSTOCK,STOCKDIAS, " & _
                 "CANTIDADVENTA, PROMCANTIDADVENTA, CANTPEDIDO, COSTOPROMEDIO, COSTOULTIMO, LINEANUMERO, TRANSFERIBLE, MANEJAVENC) " & _
-                "VALUES (" & CodigoDevuelto & ", " & detalleReposicionNeg.Rows(c).Item("CodProducto") & ", " & StockCadena & " , " & StockDias & " ," & VentaTotal & ", " & VentaPromedio & ", " & cantidad & "," & Costo_promedio & ", " & Costo & ", " & c & ", " & transferible & ", " & manejaVenc & ") "
+                "VALUES (" & CodigoDevuelto & ", " & detalleReposicionNeg.Rows(c).Item("CodProducto") & ", " & StockCadena & " , " & StockDias & " ," & VentaTotal & ", " & VentaPromedio & ", " & Decimal.Parse(cantidad, System.Globalization.CultureInfo.InvariantCulture).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & Costo_promedio & ", " & Costo & ", " & c & ", " & transferible & ", " & manejaVenc & ") "
 
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
