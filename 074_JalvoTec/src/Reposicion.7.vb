@@ -120,11 +120,12 @@ Partial Public Class Reposicion
             rta = True
         Catch ex As Exception
             ' If Rollback throws a SqlException while the transaction still has a connection, the
-            ' method returns False without showing the message.
+            ' method shows the message and returns False.
             Try
                 myTrans.Rollback("ModificarReposicion")
             Catch ex2 As SqlException
                 If myTrans.Connection IsNot Nothing Then
+                    MsgBox("Error" & vbCrLf & ex.Message)
                     rta = False
                     Return rta
                 End If
@@ -312,8 +313,8 @@ Partial Public Class Reposicion
             " --INNER JOIN SUCURSAL SU ON REP.SUCURSALDESTINO = SU.CODSUCURSAL " & vbCrLf &
             " INNER JOIN TIPOCOMPROBANTE TC ON REP.CODCOMPROBANTE = TC.CODCOMPROBANTE " & vbCrLf &
             " INNER JOIN USUARIO U ON REP.CODUSUARIO = U.CODUSUARIO " & vbCrLf &
-            " INNER JOIN PROVEEDOR PV ON PV.CODPROVEEDOR = REP.CODPROVEEDOR " & vbCrLf &
-            " INNER JOIN LABORATORIO LA ON LA.CODLABORATORIO = REP.CODPROVEEDOR " & vbCrLf &
+            " LEFT OUTER JOIN PROVEEDOR PV ON PV.CODPROVEEDOR = REP.CODPROVEEDOR " & vbCrLf &
+            " LEFT OUTER JOIN LABORATORIO LA ON LA.CODLABORATORIO = REP.CODPROVEEDOR " & vbCrLf &
             " WHERE REP.CODREPOSICION = " & codigo & " "
         Try
             cmd.Connection = sqlc
@@ -393,6 +394,7 @@ Partial Public Class Reposicion
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDetalle)
         Catch ex As Exception
+            MsgBox("Error" & vbCrLf & ex.Message)
         Finally
             ser.Cerrar(sqlc)
         End Try
