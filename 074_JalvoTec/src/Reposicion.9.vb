@@ -103,8 +103,8 @@ Partial Public Class Reposicion
               " (COSTOULTIMO) AS COSTOULTIMO, (COSTOPROMEDIO) AS COSTOPROMEDIO," & vbCrLf & _
               " (CANTIDADNETA) AS CANTIDADNETA, " & vbCrLf & _
               " (DIASVENTA)DIASVENTA, (STOCK)STOCK, PROMEDIODIARIO, STOCKDIAS, " & vbCrLf & _
-              " CASE WHEN STOCKDIAS = 0 THEN (" & diasStockMantener & " * PROMEDIODIARIO) " & vbCrLf & _
-              " ELSE (" & diasStockMantener & " - STOCKDIAS)*PROMEDIODIARIO " & vbCrLf & _
+              " CASE WHEN STOCKDIAS = 0 THEN (@diasStockMantener * PROMEDIODIARIO) " & vbCrLf & _
+              " ELSE (@diasStockMantener - STOCKDIAS)*PROMEDIODIARIO " & vbCrLf & _
               " END AS CANTIDADCOMPRA " & vbCrLf & _
               " FROM TEMDOS) " & vbCrLf & _
               " ,TEMFI2 as (" & vbCrLf & _
@@ -118,8 +118,8 @@ Partial Public Class Reposicion
               "      (MAX(T.STOCK) / ( SUM(CANTIDADNETA)/MAX(DIASVENTA)))" & vbCrLf & _
               "      ELSE 0 END AS STOCKDias," & vbCrLf & _
               " CASE WHEN  (MAX(T.STOCK) / ( SUM(CANTIDADNETA)/MAX(DIASVENTA))) = 0" & vbCrLf & _
-              "      THEN CEILING(" & diasStockMantener & " * (SUM(CANTIDADNETA)/MAX(DIASVENTA)))" & vbCrLf & _
-              "      ELSE CEILING(" & diasStockMantener & " - (MAX(T.STOCK) / ( SUM(CANTIDADNETA)/MAX(DIASVENTA)))) * (SUM(CANTIDADNETA)/MAX(DIASVENTA))" & vbCrLf & _
+              "      THEN CEILING(@diasStockMantener * (SUM(CANTIDADNETA)/MAX(DIASVENTA)))" & vbCrLf & _
+              "      ELSE CEILING(@diasStockMantener - (MAX(T.STOCK) / ( SUM(CANTIDADNETA)/MAX(DIASVENTA)))) * (SUM(CANTIDADNETA)/MAX(DIASVENTA))" & vbCrLf & _
               "      END AS CANTIDADCOMPRA" & vbCrLf & _
               " FROM temfi t" & vbCrLf & _
               " GROUP BY CODPRODUCTO, CODIGOBARRA )" & vbCrLf & _
@@ -131,6 +131,8 @@ Partial Public Class Reposicion
 
             cmd.Connection = sqlc
             cmd.CommandText = sql
+            cmd.Parameters.Clear()
+            AgregarParametroNumerico("@diasStockMantener", diasStockMantener)
             da = New SqlDataAdapter(cmd)
             da.Fill(dtVentas)
 
@@ -243,8 +245,8 @@ Partial Public Class Reposicion
               " (COSTOULTIMO) AS COSTOULTIMO, (COSTOPROMEDIO) AS COSTOPROMEDIO," & vbCrLf & _
               " (CANTIDADNETA) AS CANTIDADNETA, " & vbCrLf & _
               " (DIASVENTA)DIASVENTA, (STOCK)STOCK, PROMEDIODIARIO, STOCKDIAS, " & vbCrLf & _
-              " CASE WHEN STOCKDIAS = 0 THEN (" & diasStockMantener & " * PROMEDIODIARIO) " & vbCrLf & _
-              " ELSE (" & diasStockMantener & " - STOCKDIAS)*PROMEDIODIARIO " & vbCrLf & _
+              " CASE WHEN STOCKDIAS = 0 THEN (@diasStockMantener * PROMEDIODIARIO) " & vbCrLf & _
+              " ELSE (@diasStockMantener - STOCKDIAS)*PROMEDIODIARIO " & vbCrLf & _
               " END AS CANTIDADCOMPRA " & vbCrLf & _
               " FROM TEMDOS) " & vbCrLf & _
               " ,TEMFI2 as (" & vbCrLf & _
@@ -258,10 +260,10 @@ Partial Public Class Reposicion
               "      (MAX(T.STOCK) / ( SUM(CANTIDADNETA)/MAX(DIASVENTA)))" & vbCrLf & _
               "      ELSE 0 END AS STOCKDias," & vbCrLf & _
               " CASE WHEN  (MAX(T.STOCK) / ( SUM(CANTIDADNETA)/MAX(DIASVENTA))) = 0 THEN" & vbCrLf & _
-              "      CEILING (" & diasStockMantener & " * (SUM(CANTIDADNETA)/MAX(DIASVENTA)))" & vbCrLf & _
-              "      WHEN  (" & diasStockMantener & " - (MAX(T.STOCK) / ( SUM(CANTIDADNETA)/MAX(DIASVENTA))) ) * (SUM(CANTIDADNETA)/MAX(DIASVENTA)) > 0" & vbCrLf & _
-              "      THEN  FLOOR(" & diasStockMantener & " - (MAX(T.STOCK) / ( SUM(CANTIDADNETA)/MAX(DIASVENTA))) ) * (SUM(CANTIDADNETA)/MAX(DIASVENTA))" & vbCrLf & _
-              "      ELSE CEILING(" & diasStockMantener & " - (MAX(T.STOCK) / ( SUM(CANTIDADNETA)/MAX(DIASVENTA))) ) * (SUM(CANTIDADNETA)/MAX(DIASVENTA))" & vbCrLf & _
+              "      CEILING (@diasStockMantener * (SUM(CANTIDADNETA)/MAX(DIASVENTA)))" & vbCrLf & _
+              "      WHEN  (@diasStockMantener - (MAX(T.STOCK) / ( SUM(CANTIDADNETA)/MAX(DIASVENTA))) ) * (SUM(CANTIDADNETA)/MAX(DIASVENTA)) > 0" & vbCrLf & _
+              "      THEN  FLOOR(@diasStockMantener - (MAX(T.STOCK) / ( SUM(CANTIDADNETA)/MAX(DIASVENTA))) ) * (SUM(CANTIDADNETA)/MAX(DIASVENTA))" & vbCrLf & _
+              "      ELSE CEILING(@diasStockMantener - (MAX(T.STOCK) / ( SUM(CANTIDADNETA)/MAX(DIASVENTA))) ) * (SUM(CANTIDADNETA)/MAX(DIASVENTA))" & vbCrLf & _
               "      END AS CANTIDADCOMPRA" & vbCrLf & _
               " FROM temfi t" & vbCrLf & _
               " GROUP BY CODPRODUCTO, CODIGOBARRA )" & vbCrLf & _
@@ -273,6 +275,8 @@ Partial Public Class Reposicion
 
             cmd.Connection = sqlc
             cmd.CommandText = sql
+            cmd.Parameters.Clear()
+            AgregarParametroNumerico("@diasStockMantener", diasStockMantener)
             da = New SqlDataAdapter(cmd)
             da.Fill(dtVentas)
 
