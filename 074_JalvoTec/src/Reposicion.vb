@@ -80,12 +80,12 @@ Partial Public Class Reposicion
             sql = "DECLARE @EXISTE INTEGER, @CONDICION INTEGER, @NUMEROCOMPROBANTE INTEGER, @NUMORDEN INTEGER, @CODIGO AS NUMERIC(18) " & _
                   "SET @CODIGO = (SELECT ISNULL(MAX(CODREPOSICION), 0) + 1 FROM REPOSICION) " & _
                   "SET @CONDICION = 10 " & _
-                  "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " & _
-                                 "WHERE D.CODEMPRESA = " & CodEmpresa & " AND D.CODSUCURSAL = " & SucursalDestino & " AND D.IP = @IP AND D.CODCOMPROBANTE = " & TipoComprobante & ") " & _
+                  "SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " & _
+                                 "WHERE D.CODEMPRESA = " & CodEmpresa & " AND D.CODSUCURSAL = " & SucursalDestino & " AND D.IP = @IP AND D.CODCOMPROBANTE = " & TipoComprobante & "), 1) " & _
                   "WHILE @CONDICION = 10 " & _
                   "	BEGIN " & _
                   "		SELECT @EXISTE=ISNULL(MAX(CODREPOSICION),0) FROM REPOSICION " & _
-                  "       WHERE NUMREPOSICION = @NUMORDEN AND CODCOMPROBANTE = " & TipoComprobante & " AND CODSUCURSAL = " & SucursalDestino & " " & _
+                  "       WHERE NUMREPOSICION = @NUMORDEN AND CODCOMPROBANTE = " & TipoComprobante & " AND SUCURSALDESTINO = " & SucursalDestino & " " & _
                   "		IF @EXISTE = 0 " & _
                   "			BEGIN " & _
                   "				SET @NUMEROCOMPROBANTE = @NUMORDEN " & _
