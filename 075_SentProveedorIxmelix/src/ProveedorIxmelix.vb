@@ -359,14 +359,15 @@ Public Class ProveedorIxmelix
         " ISNULL(CC.CODCONDICION, 0) AS CODCONDICION," & _
         " ISNULL(RTRIM(CC.NUMCONDICION), ' ') AS NUMCONDICION," & _
         " ISNULL(RTRIM(CC.DESCONDICION), ' ') AS DESCONDICION," & _
-        " ISNULL(PC.CODPLANCUENTA, 0) AS CUENTACHEQUE," & _
-        " ISNULL(RTRIM(PC.NUMPLANCUENTA), ' ') AS NUMCUENTACHEQUE," & _
-        " ISNULL(RTRIM(PC.DESPLANCUENTA), ' ') AS DESCUENTACHEQUE," & _
+        " ISNULL(PCH.CODPLANCUENTA, 0) AS CUENTACHEQUE," & _
+        " ISNULL(RTRIM(PCH.NUMPLANCUENTA), ' ') AS NUMCUENTACHEQUE," & _
+        " ISNULL(RTRIM(PCH.DESPLANCUENTA), ' ') AS DESCUENTACHEQUE," & _
         " RTRIM(P.OBSERVACION) AS OBSERVACION, ISNULL(RTRIM(P.NROTIMBRADO), ' ') AS NROTIMBRADO," & _
         " CONVERT(VARCHAR(10), P.VALIDEZ, 103) AS VALIDEZ,ISNULL(RTRIM(P.EXENTO), ' ') AS EXENTO, P.CANTIDADDIAS ,P.PLAZOENTREGA" & _
         " FROM ProveedorIxmelix P LEFT OUTER JOIN ZonaIxmelix Z ON P.CODZONA = Z.CODZONA" & _
         " LEFT OUTER JOIN CiudadIxmelix C ON P.CODCIUDAD = C.CODCIUDAD" & _
         " LEFT OUTER JOIN PLANCUENTAS PC ON P.CODPLANCUENTA = PC.CODPLANCUENTA" & _
+        " LEFT OUTER JOIN PLANCUENTAS PCH ON P.CODPLANCUENTACHEQUE = PCH.CODPLANCUENTA" & _
         " LEFT OUTER JOIN TIPOCOMPROBANTE TC ON P.CODCOMPROBANTE = TC.CODCOMPROBANTE" & _
         " LEFT OUTER JOIN CONDICIONPAGO CC ON P.CODCONDICION = CC.CODCONDICION" & _
         " WHERE P.CODPROVEEDOR = " & codigo & " "
@@ -406,6 +407,8 @@ Public Class ProveedorIxmelix
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtZona)
         Catch ex As Exception
+        Finally
+            ser.Cerrar(sqlc)
         End Try
         Return dtZona
     End Function
@@ -431,7 +434,7 @@ Public Class ProveedorIxmelix
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If Not dr Is Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
         Return CStr(ultimo)
@@ -454,6 +457,8 @@ Public Class ProveedorIxmelix
             da.Fill(dtContacto)
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            ser.Cerrar(sqlc)
         End Try
         Return dtContacto
     End Function
