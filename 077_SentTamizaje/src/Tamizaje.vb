@@ -304,19 +304,19 @@ SELECT @CODIGO AS CODIGO, @NUMEROCOMPROBANTE AS NUMERO "
         cmd.Connection = sqlc
         cmd.Transaction = myTrans
 
-        If cod_medico = "" Then
-            cod_medico = "0"
-        End If
-
-        ' Empty text and 0 both become SQL null for CODMEDICO. CDbl runs before the Try, so text
-        ' that is not a number raises to the caller instead of returning False.
-        If CDbl(cod_medico) = 0 Then
-            cod_medico = "null"
-        Else
-            cod_medico = cod_medico
-        End If
-
         Try
+            If cod_medico = "" Then
+                cod_medico = "0"
+            End If
+
+            ' Empty text and 0 both become SQL null for CODMEDICO. CDbl runs inside the Try, so text
+            ' that is not a number rolls back and returns False.
+            If CDbl(cod_medico) = 0 Then
+                cod_medico = "null"
+            Else
+                cod_medico = cod_medico
+            End If
+
             sql = ""
             sql = ""
             ' Detail rows are replaced, not updated: all are deleted, then re-inserted from
@@ -558,7 +558,7 @@ end as Existe "
                 ser.Cerrar(sqlc)
             End Try
         Finally
-
+            ser.Cerrar(sqlc)
         End Try
     End Function
 
@@ -584,17 +584,17 @@ AND PR.CODSUCURSAL = @SUCU "
             da = New SqlClient.SqlDataAdapter(sql, sqlc)
             ds = New DataSet
             da.Fill(ds)
-            ser.Cerrar(sqlc)
             Return ds
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
+            ser.Cerrar(sqlc)
         End Try
 
     End Function
 
     ''' <summary>
-    ''' There is no Try, so errors reach the caller. The join with PRECIO yields one row per price
+    ''' Errors reach the caller after the connection is closed. The join with PRECIO yields one row per price
     ''' row of the product, or one row with CODLISTA 0 when it has none. The CAST cuts lookup codes
     ''' and descriptions to 40 characters.
     ''' </summary>
@@ -675,10 +675,13 @@ AND PR.CODSUCURSAL = @SUCU "
 " & "LEFT OUTER JOIN TIPOLISTA TL ON PR.CODLISTA = TL.CODLISTA 
 " & "WHERE P.CODPRODUCTO = " & codigo_de_producto & " AND P.CODEMPRESA = " & codigo_empresa
         sql = sql & ""
-        da = New SqlClient.SqlDataAdapter(sql, sqlc)
-        ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(sqlc)
-        Return ds
+        Try
+            da = New SqlClient.SqlDataAdapter(sql, sqlc)
+            ds = New DataSet
+            da.Fill(ds)
+            Return ds
+        Finally
+            ser.Cerrar(sqlc)
+        End Try
     End Function
 End Class
