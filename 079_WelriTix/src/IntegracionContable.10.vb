@@ -267,7 +267,7 @@ Partial Public Class IntegracionContable
         Catch ex As Exception
             MsgBox(ex.ToString())
         Finally
-            dr1.Close()
+            If dr1 IsNot Nothing Then dr1.Close()
         End Try
 
         If Not tieneDatos Then
@@ -293,6 +293,10 @@ Partial Public Class IntegracionContable
             da = New SqlDataAdapter(cmd)
             da.Fill(dtAsientosEliminados)
         Catch ex As Exception
+            MsgBox(ex.ToString())
+            ser.Cerrar(cnn)
+            ser.Cerrar(cnn1)
+            Return "Registros no fueron eliminados!"
         Finally
         End Try
 
@@ -379,7 +383,7 @@ Partial Public Class IntegracionContable
         Catch ex As Exception
             MsgBox(ex.ToString())
         Finally
-            dr1.Close()
+            If dr1 IsNot Nothing Then dr1.Close()
         End Try
 
         If Not tieneDatos Then
@@ -405,6 +409,10 @@ Partial Public Class IntegracionContable
             da = New SqlDataAdapter(cmd)
             da.Fill(dtAsientosEliminados)
         Catch ex As Exception
+            MsgBox(ex.ToString())
+            ser.Cerrar(cnn)
+            ser.Cerrar(cnn1)
+            Return "Registros no fueron eliminados!"
         Finally
         End Try
 
