@@ -226,6 +226,7 @@ Partial Public Class IntegracionContable
         Try
 
             'Iniciamos los objetos
+            myTrans = Nothing
             ser = New BD.ABD
             cnn = New SqlConnection
             cnn = ser.Abrir
@@ -274,7 +275,7 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
 
             Try
-                myTrans.Rollback("IntegracionContableVentas")
+                If myTrans IsNot Nothing Then myTrans.Rollback("IntegracionContableVentas")
             Catch ex2 As SqlException
                 If myTrans.Connection Is Nothing Then
                 Else
