@@ -75,6 +75,7 @@ Partial Public Class IntegracionContable
             da.Fill(dt)
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
         Finally
             ser.Cerrar(cnn)
         End Try
@@ -94,8 +95,8 @@ Partial Public Class IntegracionContable
                   " SET @EMPRESA = " & codEmpresa & "  " & vbCrLf &
                   " set @Inicio = (select pa.inicio from conparametro pa where codempresa = @EMPRESA) " & vbCrLf &
                   " set @Fin    = (select pa.fin from conparametro pa where codempresa = @EMPRESA)   " & vbCrLf &
-                  " SET @CODCONVENTA = (SELECT ISNULL(MAX(CODCONVENTAS),0) FROM CONVENTAS) " & vbCrLf &
-                  " SET @NUMVENTACON = (SELECT isnull(MAX(NUMVENTA), 0) AS maximo FROM CONVENTAS WHERE CODEMPRESA = @EMPRESA and FECCOMPROBANTE between @inicio and @fin) " & vbCrLf &
+                  " SET @CODCONVENTA = (SELECT ISNULL(MAX(CODCONVENTAS),0) FROM CONVENTAS WITH (UPDLOCK, HOLDLOCK)) " & vbCrLf &
+                  " SET @NUMVENTACON = (SELECT isnull(MAX(NUMVENTA), 0) AS maximo FROM CONVENTAS WITH (UPDLOCK, HOLDLOCK) WHERE CODEMPRESA = @EMPRESA and FECCOMPROBANTE between @inicio and @fin) " & vbCrLf &
                   " SELECT @CODCONVENTA AS CODCONVENTA, @NUMVENTACON AS NUMVENTACON "
             cmd.CommandText = sql
             cmd.CommandTimeout = 600000
@@ -190,7 +191,7 @@ Partial Public Class IntegracionContable
         Catch ex As Exception
             MsgBox(ex.ToString)
             Try
-                myTrans.Rollback("IntegracionContableVentas")
+                If myTrans IsNot Nothing AndAlso myTrans.Connection IsNot Nothing AndAlso myTrans.Connection Is cnn Then myTrans.Rollback("IntegracionContableVentas")
             Catch elamado As SqlException
                 If myTrans.Connection IsNot Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
