@@ -8,7 +8,7 @@ Partial Public Class IntegracionContable
     Public Function DevolucionesVentas(ByVal codEmpresa As Long, ByVal codUsuario As Long, ByVal candecimalesimporte As Integer, ByVal codMonedaPrincipal As Long, ByVal fecha_asiento As Date) As String
 
         dt = New DataTable
-        dt = Moneda_Cotizacion(codEmpresa, codMonedaPrincipal, Now.ToShortDateString).Tables("Table")
+        dt = Moneda_Cotizacion(codEmpresa, codMonedaPrincipal, fecha_asiento.ToShortDateString).Tables("Table")
 
         cotizacion1 = CStr(dt.Rows(0)("Cotizacion1venta"))
         cotizacion1 = cotizacion1.Replace(".", "")
@@ -651,6 +651,7 @@ Partial Public Class IntegracionContable
             sql = sql & " DECLARE @MOVI TABLE( "
             sql = sql & " CODDEVOLUCION NUMERIC(18), "
             sql = sql & " CODASIENTO NUMERIC(18)) "
+            sql = sql & " DELETE FROM @MOVI "
             sql = sql & " /* TABLA PARA MOVIASIENTOMOVI*/ "
             sql = sql & " INSERT INTO @MOVI "
             sql = sql & " SELECT D.CODDEVOLUCION, @CODASIENTO "
