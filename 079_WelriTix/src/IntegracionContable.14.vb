@@ -378,7 +378,7 @@ Partial Public Class IntegracionContable
             sql = sql & " AND ISNULL((SELECT (M.CODORDENPRODUCCION) FROM MOVIASIENTOMOVI M WHERE M.CODORDENPRODUCCION = (OP.CODORDENPRODUCCION)),0) = 0 "
             sql = sql & " AND (SELECT COUNT(MP.CODPRODUCTO) FROM ORDENPRODUCCIONMATERIAPRIMA MP INNER JOIN PRODUCTOS PP ON MP.CODPRODUCTOMATERIAPRIMA = PP.CODPRODUCTO "
             sql = sql & " WHERE PP.CUENTAMERCADERIA IS NULL AND MP.CODORDENPRODUCCION = OP.CODORDENPRODUCCION) = 0 "
-            sql = sql & " GROUP BY MONTH(OP.FECHAOP), OP.CODSUCURSAL "
+            sql = sql & " GROUP BY YEAR(OP.FECHAOP), MONTH(OP.FECHAOP), OP.CODSUCURSAL "
             sql = sql & " ORDER BY ORDENFECHA, NUMSUCURSALOP "
             sql = sql & " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) + 1 FROM MOVIASIENTO) "
             sql = sql & " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) + 1 FROM MOVIASIENTO) "
@@ -411,7 +411,7 @@ Partial Public Class IntegracionContable
             sql = sql & " INNER JOIN SUCURSAL S ON  "
             sql = sql & " OP.CODSUCURSAL = S.CODSUCURSAL "
             sql = sql & " WHERE OP.CODEMPRESA = @CODEMPRESA "
-            sql = sql & " AND MONTH(OP.FECHAOP) = MONTH(@FECHAOP) "
+            sql = sql & " AND MONTH(OP.FECHAOP) = MONTH(@FECHAOP) AND YEAR(OP.FECHAOP) = YEAR(@FECHAOP) "
             sql = sql & " AND OP.CODSUCURSAL = @CODSUCURSALOP "
             sql = sql & " " & condicionesProduccion & "  "
             sql = sql & " AND P.CUENTAMERCADERIA IS NOT NULL "
@@ -428,7 +428,7 @@ Partial Public Class IntegracionContable
             sql = sql & " INNER JOIN SUCURSAL S ON  "
             sql = sql & " OP.CODSUCURSAL = S.CODSUCURSAL "
             sql = sql & " WHERE OP.CODEMPRESA = @CODEMPRESA "
-            sql = sql & " AND MONTH(OP.FECHAOP) = MONTH(@FECHAOP) "
+            sql = sql & " AND MONTH(OP.FECHAOP) = MONTH(@FECHAOP) AND YEAR(OP.FECHAOP) = YEAR(@FECHAOP) "
             sql = sql & " AND OP.CODSUCURSAL = @CODSUCURSALOP "
             sql = sql & " " & condicionesProduccion & "  "
             sql = sql & " AND P.CUENTAMERCADERIA IS NOT NULL "
@@ -488,7 +488,7 @@ Partial Public Class IntegracionContable
             sql = sql & " WHERE OP.CODEMPRESA =   @CODEMPRESA "
             sql = sql & " AND P.CUENTAMERCADERIA IS NOT NULL "
             sql = sql & " AND PP.CUENTAMERCADERIA IS NOT NULL "
-            sql = sql & " AND MONTH(OP.FECHAOP) = MONTH(@FECHAOP) "
+            sql = sql & " AND MONTH(OP.FECHAOP) = MONTH(@FECHAOP) AND YEAR(OP.FECHAOP) = YEAR(@FECHAOP) "
             sql = sql & " AND OP.CODSUCURSAL = @CODSUCURSALOP "
             sql = sql & " " & condicionesProduccion & "  "
             sql = sql & " AND (SELECT COUNT(CODORDENPRODUCCION) FROM MOVIASIENTOMOVI WHERE CODORDENPRODUCCION = OP.CODORDENPRODUCCION) = 0 "
@@ -531,7 +531,7 @@ Partial Public Class IntegracionContable
                 cantArsencontable = dr("CONTADOR")
 
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
 
@@ -553,7 +553,7 @@ Partial Public Class IntegracionContable
         Catch ex As Exception
             MsgBox(ex.ToString)
             Try
-                myTrans.Rollback("IntegracionOrdenProd")
+                myTrans.Rollback("IntegracionOrdenProd.")
             Catch ex2 As SqlException
                 If myTrans.Connection IsNot Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
