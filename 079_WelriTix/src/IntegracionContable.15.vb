@@ -230,7 +230,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 registros = CLng(dr("CONTADOR"))
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
             End Try
