@@ -51,7 +51,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 existeasiento = CLng(dr("CONTADOR"))
             Catch ex As Exception
-
+                Throw
             Finally
                 dr.Close()
             End Try
@@ -294,6 +294,18 @@ Partial Public Class IntegracionContable
                        " FETCH NEXT FROM CURSORAJUSTES INTO @COLUMNA, @CODAJUSTE, @NUMAJUSTE, @FECHAAJUSTE, @CODMONEDA, " &
                        " @COTIZACION1, @COTIZACION2, @CODSUCURSALAJUSTE, @IMPORTE, @CODPLANCUENTA, @ORDENFECHA, @TIPOAJUSTE " &
                        " END " &
+                       " IF @SUMADEBE > @SUMAHABER " &
+                       " BEGIN " &
+                       " SET @DIFERENCIA = @SUMADEBE  - @SUMAHABER " &
+                       " UPDATE MOVIASIENTODET SET IMPORTEHABER = IMPORTEHABER + @DIFERENCIA " &
+                       " WHERE CODASIENTO = @CODASIENTO AND CODDETASIENTO = @ULTIMALINEAHABER " &
+                       " END " &
+                       " IF @SUMADEBE < @SUMAHABER " &
+                       " BEGIN " &
+                       " SET @DIFERENCIA = @SUMAHABER  - @SUMADEBE " &
+                       " UPDATE MOVIASIENTODET SET IMPORTEDEBE = IMPORTEDEBE + @DIFERENCIA " &
+                       " WHERE CODASIENTO = @CODASIENTO AND CODDETASIENTO = @ULTIMALINEADEBE " &
+                       " END " &
                        " CLOSE CURSORAJUSTES " &
                        " DEALLOCATE CURSORAJUSTES " &
                        " SELECT @CONTADOR AS CONTADOR "
@@ -315,7 +327,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 contador = CLng(dr("CONTADOR"))
             Catch ex
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
             End Try
@@ -332,8 +344,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("IntegracionAjustes")
-            Catch ex2 As SqlException
-                If myTrans.Connection IsNot Nothing Then
+            Catch ex2 As Exception
+                If myTrans IsNot Nothing AndAlso myTrans.Connection IsNot Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             Finally
