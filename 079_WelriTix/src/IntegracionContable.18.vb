@@ -527,8 +527,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("IntegracionContableCompras")
-            Catch exTransaction As SqlException
-                If Not myTrans.Connection Is Nothing Then
+            Catch exTransaction As Exception
+                If myTrans IsNot Nothing AndAlso Not myTrans.Connection Is Nothing Then
                     mensaje = "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                     Return mensaje
                 End If
