@@ -240,7 +240,7 @@ Partial Public Class IntegracionContable
             " SET @CONLINEA = 0 " & vbCrLf & _
             " DECLARE CURSORDETALLE CURSOR STATIC FOR " & vbCrLf & _
             "" & vbCrLf & _
-            " SELECT  1 AS CUENTAMERCADERIA, " & vbCrLf & _
+            " SELECT DISTINCT 1 AS CUENTAMERCADERIA, " & vbCrLf & _
             " ISNULL((SELECT SUM((COD.COSTOBRUTO * COD.CANTIDADCOMPRA)) " & vbCrLf & _
             " FROM COMPRASDETALLE COD " & vbCrLf & _
             " WHERE COD.IVA = 0 AND COD.CODCOMPRA IN(SELECT INCLUYE FROM @TABLA WHERE CODCOMPRA = @CODCOMPRA) " & vbCrLf & _
@@ -289,7 +289,7 @@ Partial Public Class IntegracionContable
             " SET @TOTALHABER =  @TCOMPRA " & vbCrLf & _
             " SET @CONLINEA = 0 " & vbCrLf & _
             " DECLARE CURSORDETALLE CURSOR STATIC FOR " & vbCrLf & _
-            " SELECT 1 AS ORDEN, 1 AS CUENTAMERCADERIA, " & vbCrLf & _
+            " SELECT DISTINCT 1 AS ORDEN, 1 AS CUENTAMERCADERIA, " & vbCrLf & _
             " ISNULL((SELECT SUM(((COD.COSTOBRUTO + ROUND(COD.FACTORPROMEDIO,5,1)) * COD.CANTIDADCOMPRA)) " & vbCrLf & _
             " FROM COMPRASDETALLE COD " & vbCrLf & _
             " WHERE COD.IVA = 0 AND COD.FACTORPROMEDIO > 0 " & vbCrLf & _
@@ -305,7 +305,7 @@ Partial Public Class IntegracionContable
             " WHERE CD.FACTORPROMEDIO > 0 " & vbCrLf & _
             " AND CD.CODCOMPRA IN(SELECT INCLUYE FROM @TABLA WHERE CODCOMPRA = @CODCOMPRA) " & vbCrLf & _
             " UNION ALL /*Comprobante del IVA*/ " & vbCrLf & _
-            " SELECT 2 AS ORDEN, 1 AS CUENTAMERCADERIA, " & vbCrLf & _
+            " SELECT DISTINCT 2 AS ORDEN, 1 AS CUENTAMERCADERIA, " & vbCrLf & _
             " ISNULL((SELECT SUM((COD.COSTOBRUTO * COD.CANTIDADCOMPRA)) " & vbCrLf & _
             " FROM COMPRAS C, COMPRASDETALLE COD " & vbCrLf & _
             " WHERE C.CODCOMPRA = COD.CODCOMPRA " & vbCrLf & _
@@ -488,8 +488,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("IntegracionContableCompras")
-            Catch ins As SqlException
-                If myTrans.Connection IsNot Nothing Then
+            Catch ins As Exception
+                If myTrans IsNot Nothing AndAlso myTrans.Connection IsNot Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             Finally
