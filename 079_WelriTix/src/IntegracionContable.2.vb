@@ -81,6 +81,8 @@ Partial Public Class IntegracionContable
 
                 If Not dr("CODCENTRO") = 0 Then
                     cenCosto = dr("CODCENTRO")
+                Else
+                    cenCosto = 0
                 End If
 
                 comentarioD = "Compra s/ Doc.Nº: " & Funcion.Cadenas.AllTrim(dr("NUMCOMPROBANTE")) & " del " & dr("FECCOMPROBANTE") & " " & dr("PROVEEDOR")
@@ -145,6 +147,7 @@ Partial Public Class IntegracionContable
                                   "VALUES(" & dr1("CODIVA") & ", " & importeIva & ", " & codigoEncabezado & ", " & "" & impuesto & ") " & vbNewLine
                         End While
                     Catch ex As Exception
+                        Throw
                     Finally
                         dr1.Close()
                     End Try
@@ -198,8 +201,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("IntegracionContableProveedores")
-            Catch ex1 As SqlException
-                If Not myTrans.Connection Is Nothing Then
+            Catch ex1 As Exception
+                If myTrans IsNot Nothing AndAlso Not myTrans.Connection Is Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             Finally
