@@ -269,18 +269,18 @@ Partial Public Class IntegracionContable
 
         '_______________________________________________________
         sql = sql + " /*MOVIASIENTO*/ " &
-" SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) FROM MOVIASIENTO) " &
-" SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) FROM MOVIASIENTO) " &
+" SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " &
+" SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " &
 " SET @CODSISTEMAS = (SELECT MAX(CODSISTEMAS) FROM SISTEMAS WHERE NUMSISTEMAS = '3' AND CODEMPRESA = @CODEMPRESA) " &
 " SET @CODMODULO = " & CodModulo & " " &
 " DECLARE CURSORMOVIASIENTO CURSOR STATIC FOR " &
-" SELECT MAX(ORDEN) AS ORDEN, SUM(ROUND(IMPORTECOBRO,0)) AS IMPORTEREAL, " &
+" SELECT MAX(ORDEN) AS ORDEN, SUM(ROUND(IMPORTECOBRO," & candecimalesimporte & ")) AS IMPORTEREAL, " &
 " CODCOBRANZA AS CODCOBRANZA, MAX(NUMCOMPROBANTE) AS NUMCOMPROBANTE, " &
 " MAX(FECHACOBRO) AS FECHACOBRO, MAX(CODSUCURSAL) AS CODSUCURSAL, CUENTACONTABLE  AS CUENTACONTABLE, " &
 " MAX(CLIENTE) AS CLIENTE " &
 " FROM @TABLA WHERE ORDEN = 1 GROUP BY CODCOBRANZA, CUENTACONTABLE " &
 " UNION ALL " &
-" SELECT MAX(ORDEN) AS ORDEN, SUM(ROUND(IMPORTECOBRO,0)) AS IMPORTEREAL, " &
+" SELECT MAX(ORDEN) AS ORDEN, SUM(ROUND(IMPORTECOBRO," & candecimalesimporte & ")) AS IMPORTEREAL, " &
 " CODCOBRANZA AS CODCOBRANZA, MAX(NUMCOMPROBANTE) AS MAXCOMPROBANTE, " &
 " MAX(FECHACOBRO) AS FECHACOBRO, MAX(CODSUCURSAL) AS CODSUCURSAL, CUENTACONTABLE AS CUENTACONTABLE, " &
 " MAX(CLIENTE) AS CLIENTE " &
@@ -346,7 +346,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 CantidadRegistros = dr("CONTADOR")
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
 
             Finally
                 dr.Close()
@@ -369,7 +369,9 @@ Partial Public Class IntegracionContable
         Catch ex As Exception
             MsgBox(ex.ToString)
             Try
-                myTrans.Rollback("IntegracionCobros")
+                If myTrans IsNot Nothing AndAlso myTrans.Connection IsNot Nothing Then
+                    myTrans.Rollback("IntegracionCobros")
+                End If
             Catch ex2 As SqlException
                 If myTrans.Connection IsNot Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
