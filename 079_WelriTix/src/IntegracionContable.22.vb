@@ -461,7 +461,7 @@ Partial Public Class IntegracionContable
             & " END " & vbCrLf _
             & " FETCH NEXT FROM CURSORMOVIASIENTO INTO @ORDEN, @COLUMNA, @IMPORTE, @CUENTACONTABLE, @CODPAGANZA, " & vbCrLf _
             & " @NUMCOMPROBANTE, @FECHA, @CODSUCURSAL, @PROV " & vbCrLf _
-            & " IF  @CODANTERIOR <> @CODPAGANZA " & vbCrLf _
+            & " IF  @@FETCH_STATUS <> 0 OR @CODANTERIOR <> @CODPAGANZA " & vbCrLf _
             & " BEGIN " & vbCrLf _
             & " SET @DIFERENCIA = ABS(@SUMADEBE - @SUMAHABER) " & vbCrLf _
             & " IF @SUMADEBE > @SUMAHABER " & vbCrLf _
@@ -519,8 +519,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("IntegracionPagos")
-            Catch ex1 As SqlException
-                If Not myTrans.Connection Is Nothing Then
+            Catch ex1 As Exception
+                If Not myTrans Is Nothing AndAlso Not myTrans.Connection Is Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             Finally
