@@ -272,7 +272,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 conteoR = CType(dr("CONTADOR"), Long)
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
             End Try
@@ -295,8 +295,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("Depositos")
-            Catch ex1 As SqlException
-                If myTrans.Connection IsNot Nothing Then
+            Catch ex1 As Exception
+                If myTrans IsNot Nothing AndAlso myTrans.Connection IsNot Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             Finally
