@@ -38,8 +38,8 @@ Partial Public Class IntegracionContable
                   " SET @CONTADOR = 0 " & _
                   " SET @CODANTERIOR = 0 " & _
                   " /*MOVIASIENTO*/ " & _
-                  " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) FROM MOVIASIENTO) " & _
-                  " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) FROM MOVIASIENTO) " & _
+                  " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " & _
+                  " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " & _
                   " SET @CODSISTEMAS = (SELECT MAX(CODSISTEMAS) FROM SISTEMAS WHERE NUMSISTEMAS = '4' AND CODEMPRESA = @CODEMPRESA) " & _
                   " SET @CODSUCURSAL = (SELECT MAX(CODSUCURSAL) FROM SUCURSAL WHERE NUMSUCURSAL = '001' AND CODEMPRESA = @CODEMPRESA) " & _
                   " SET @CODMODULO = " & CodModulo & " " & _
@@ -153,8 +153,8 @@ Partial Public Class IntegracionContable
                   " ORDER BY ORDENFECHA " & _
                   " OPEN CURSORMOVIASIENTO " & _
                   " /*MOVIASIENTO*/ " & _
-                  " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) FROM MOVIASIENTO) " & _
-                  " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) FROM MOVIASIENTO) " & _
+                  " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " & _
+                  " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " & _
                   " SET @CODSISTEMAS = (SELECT MAX(CODSISTEMAS) FROM SISTEMAS WHERE NUMSISTEMAS = '4' AND CODEMPRESA = @CODEMPRESA) " & _
                   " SET @CODSUCURSAL = (SELECT MAX(CODSUCURSAL) FROM SUCURSAL WHERE NUMSUCURSAL = '001' AND CODEMPRESA = @CODEMPRESA) " & _
                   " SET @CODMODULO =  " & CodModulo & " " & _
@@ -185,7 +185,7 @@ Partial Public Class IntegracionContable
                   " AND TD.CODPLANCUENTA IS NOT NULL " & _
                   " AND D.CODEMPRESA = @CODEMPRESA " & _
                   " AND D.ANULADO = 0 " & _
-                  " AND CAST(D.FECHA AS DATETIME) = CAST(@FECHA AS DATETIME) " & _
+                  " AND CAST(D.FECHAVENCIMIENTO AS DATETIME) = @FECHACHEQUE " & _
                   " AND (SELECT COUNT(M.CODDEBITO) FROM MOVIASIENTOMOVI M WHERE M.CODDEBITO = D.CODDEBITO) = 0 " & _
                   " " & condicionesCheques & " " & _
                   " GROUP BY TD.CODPLANCUENTA " & _
@@ -199,7 +199,7 @@ Partial Public Class IntegracionContable
                   " AND TD.CODPLANCUENTA IS NOT NULL " & _
                   " AND D.CODEMPRESA =  @CODEMPRESA " & _
                   " AND D.ANULADO = 0 " & _
-                  " AND CAST(D.FECHA AS DATETIME) = CAST(@FECHA AS DATETIME) " & _
+                  " AND CAST(D.FECHAVENCIMIENTO AS DATETIME) = @FECHACHEQUE " & _
                   " AND (SELECT COUNT(M.CODDEBITO) FROM MOVIASIENTOMOVI M WHERE M.CODDEBITO = D.CODDEBITO) = 0 " & _
                   " " & condicionesCheques & " " & _
                   " GROUP BY CB.CODPLANCUENTA " & _
@@ -249,7 +249,7 @@ Partial Public Class IntegracionContable
                   " AND TD.CODPLANCUENTA IS NOT NULL " & _
                   " AND D.CODEMPRESA = @CODEMPRESA " & _
                   " AND D.ANULADO = 0 " & _
-                  " AND CAST(D.FECHA AS DATETIME) = CAST(@FECHA AS DATETIME) " & _
+                  " AND CAST(D.FECHAVENCIMIENTO AS DATETIME) = @FECHACHEQUE " & _
                   " AND (SELECT COUNT(M.CODDEBITO) FROM MOVIASIENTOMOVI M WHERE M.CODDEBITO = D.CODDEBITO) = 0 " & _
                   " " & condicionesCheques & " " & _
                   " OPEN CURSORMOVIASIENTOMOVI " & _
@@ -288,7 +288,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 contador = dr.Item("CONTADOR")
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
             End Try
