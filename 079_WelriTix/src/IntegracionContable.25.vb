@@ -481,6 +481,7 @@ Partial Public Class IntegracionContable
             sql = sql & " SET @EMPRESA =  " & codEmpresa & " "
             sql = sql & " SET @USUARIO =   " & codUsuario & " "
             sql = sql & " SET @CENTROCOSTO = " & CodCentroCosto & " "
+            sql = sql & " SET @MONEDAPRINCIPAL = " & codMonedaPrincipal & " "
             sql = sql & " SET @COTIZACION1P =  " & cotizacion1 & " "
             sql = sql & " SET @COTIZACION2P =  " & cotizacion2 & " "
 
@@ -738,6 +739,7 @@ Partial Public Class IntegracionContable
             sql = sql & " END "
 
             sql = sql & " DECLARE @MOVI TABLE(CODDEVOLUCION NUMERIC(18), CODASIENTO NUMERIC(18)) "
+            sql = sql & " DELETE FROM @MOVI "
             sql = sql & " /* TABLA PARA MOVIASIENTOMOVI*/ "
             sql = sql & " INSERT INTO @MOVI "
             sql = sql & " SELECT D.CODDEVOLUCION, @CODASIENTO "
