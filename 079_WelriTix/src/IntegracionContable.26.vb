@@ -126,6 +126,7 @@ Partial Public Class IntegracionContable
                                 impuesto & ") " & vbCrLf
                         End While
                     Catch ex As Exception
+                        Throw
                     Finally
                         dr1.Close()
                     End Try
@@ -168,8 +169,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString(), MsgBoxStyle.OkOnly)
             Try
                 myTrans.Rollback("ComprasProveedores")
-            Catch sqlEx As SqlException
-                If Not myTrans.Connection Is Nothing Then
+            Catch sqlEx As Exception
+                If Not myTrans Is Nothing AndAlso Not myTrans.Connection Is Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             End Try
