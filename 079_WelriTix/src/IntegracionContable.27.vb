@@ -45,7 +45,7 @@ Partial Public Class IntegracionContable
         sql = sql & " SELECT 1 AS COLUMNA, MAX(V.CODSUCURSAL) AS CODSUCURSAL, MAX(V.CODVENTA) AS CODVENTA, " & vbCrLf
         sql = sql & " RTRIM(MAX(V.NUMVENTA)) AS NUMVENTA, CAST(MAX(V.FECHAVENTA) AS DATETIME) AS FECHAVENTA, " & vbCrLf
         sql = sql & " MAX(V.CODMONEDA) AS CODMONEDA, SUM(VD.CANTIDADVENTA * VD.COSTOPROMEDIO * V.COTIZACION1) AS IMPORTE, " & vbCrLf
-        sql = sql & " CS.CUENTACOSTO AS CODPLANCUENTA, MONTH(MAX(V.FECHAVENTA)) AS MES " & vbCrLf
+        sql = sql & " CS.CUENTACOSTO AS CODPLANCUENTA, YEAR(MAX(V.FECHAVENTA)) * 100 + MONTH(MAX(V.FECHAVENTA)) AS MES " & vbCrLf
         sql = sql & " FROM VENTAS V " & vbCrLf
         sql = sql & " INNER JOIN VENTASDETALLE VD ON VD.CODVENTA = V.CODVENTA " & vbCrLf
         sql = sql & " INNER JOIN PRODUCTOS P ON VD.CODPRODUCTO = P.CODPRODUCTO " & vbCrLf
@@ -59,12 +59,12 @@ Partial Public Class IntegracionContable
         sql = sql & " AND V.ESTADO = 0 " & vbCrLf
         sql = sql & " /*AND ISNULL((SELECT (M.CODVENTA) FROM MOVIASIENTOMOVI M WHERE M.CODVENTA = V.CODVENTA),0) = 0 */ " & vbCrLf
         sql = sql & " AND (SELECT COUNT(VE.CODVENTA) FROM VENTAS VE , MOVIASIENTOMOVI M WHERE M.CODVENTA = VE.CODVENTA AND VE.CODVENTA = V.CODVENTA)=0 " & vbCrLf
-        sql = sql & " GROUP BY MONTH(V.FECHAVENTA), CS.CUENTACOSTO " & vbCrLf
+        sql = sql & " GROUP BY YEAR(V.FECHAVENTA), MONTH(V.FECHAVENTA), CS.CUENTACOSTO " & vbCrLf
         sql = sql & " UNION ALL " & vbCrLf
         sql = sql & " SELECT 2 AS COLUMNA, MAX(V.CODSUCURSAL) AS CODSUCURSAL, MAX(V.CODVENTA) AS CODVENTA, " & vbCrLf
         sql = sql & " RTRIM(MAX(V.NUMVENTA)) AS NUMVENTA, CAST(MAX(V.FECHAVENTA) AS DATETIME) AS FECHAVENTA, " & vbCrLf
         sql = sql & " MAX(V.CODMONEDA) AS CODMONEDA, SUM(VD.CANTIDADVENTA * VD.COSTOPROMEDIO * V.COTIZACION1) AS IMPORTE, " & vbCrLf
-        sql = sql & " CS.CUENTAMERCADERIA AS CODPLANCUENTA, MONTH(MAX(V.FECHAVENTA)) AS MES " & vbCrLf
+        sql = sql & " CS.CUENTAMERCADERIA AS CODPLANCUENTA, YEAR(MAX(V.FECHAVENTA)) * 100 + MONTH(MAX(V.FECHAVENTA)) AS MES " & vbCrLf
         sql = sql & " FROM VENTAS V " & vbCrLf
         sql = sql & " INNER JOIN VENTASDETALLE VD ON VD.CODVENTA = V.CODVENTA " & vbCrLf
         sql = sql & " INNER JOIN PRODUCTOS P ON VD.CODPRODUCTO = P.CODPRODUCTO " & vbCrLf
@@ -78,7 +78,7 @@ Partial Public Class IntegracionContable
         sql = sql & " AND V.ESTADO = 0 " & vbCrLf
         sql = sql & " /* AND ISNULL((SELECT (M.CODVENTA) FROM MOVIASIENTOMOVI M WHERE M.CODVENTA = V.CODVENTA),0) = 0 */ " & vbCrLf
         sql = sql & " AND (SELECT COUNT(VE.CODVENTA) FROM VENTAS VE , MOVIASIENTOMOVI M WHERE M.CODVENTA = VE.CODVENTA AND VE.CODVENTA = V.CODVENTA)=0 " & vbCrLf
-        sql = sql & " GROUP BY MONTH(V.FECHAVENTA), CS.CUENTAMERCADERIA " & vbCrLf
+        sql = sql & " GROUP BY YEAR(V.FECHAVENTA), MONTH(V.FECHAVENTA), CS.CUENTAMERCADERIA " & vbCrLf
         sql = sql & " ORDER BY MES, COLUMNA, CODPLANCUENTA " & vbCrLf
         sql = sql & " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) FROM MOVIASIENTO) " & vbCrLf
         sql = sql & " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) FROM MOVIASIENTO) " & vbCrLf
@@ -90,10 +90,10 @@ Partial Public Class IntegracionContable
         sql = sql & " SET @SUMADEBE = 0 " & vbCrLf
         sql = sql & " SET @SUMAHABER = 0 " & vbCrLf
         sql = sql & " SET @DIFERENCIA = 0 " & vbCrLf
-        sql = sql & " SET @MES = MONTH(@FECHAVENTA) " & vbCrLf
+        sql = sql & " SET @MES = YEAR(@FECHAVENTA) * 100 + MONTH(@FECHAVENTA) " & vbCrLf
         sql = sql & " WHILE @@FETCH_STATUS = 0 " & vbCrLf
         sql = sql & " BEGIN " & vbCrLf
-        sql = sql & " IF @MES <> MONTH(@FECHAVENTA) " & vbCrLf
+        sql = sql & " IF @MES <> YEAR(@FECHAVENTA) * 100 + MONTH(@FECHAVENTA) " & vbCrLf
         sql = sql & " BEGIN " & vbCrLf
         sql = sql & " SET @PRIMERO = 0 " & vbCrLf
         sql = sql & " IF @SUMADEBE > @SUMAHABER " & vbCrLf
@@ -126,6 +126,7 @@ Partial Public Class IntegracionContable
         sql = sql & " SET @CODDETASIENTO = 1 " & vbCrLf
 
         sql = sql & " SET @COMENTARIOD = 'Costos de Ventas de '  + DATENAME(MONTH, @FECHAVENTA) " & vbCrLf
+        sql = sql & " SET @MES = YEAR(@FECHAVENTA) * 100 + MONTH(@FECHAVENTA) " & vbCrLf
 
         sql = sql & " DECLARE CURSORMOVIASIENTOMOVI CURSOR  FOR " & vbCrLf
         sql = sql & " SELECT  DISTINCT V.CODVENTA AS CODVENTA " & vbCrLf
@@ -138,7 +139,7 @@ Partial Public Class IntegracionContable
         sql = sql & " " & condicionesCostos & " " & vbCrLf
         sql = sql & " AND CS.CUENTAMERCADERIA IS NOT NULL " & vbCrLf
         sql = sql & " AND CS.CUENTACOSTO IS NOT NULL " & vbCrLf
-        sql = sql & " AND MONTH(V.FECHAVENTA) = @MES " & vbCrLf
+        sql = sql & " AND YEAR(V.FECHAVENTA) * 100 + MONTH(V.FECHAVENTA) = @MES " & vbCrLf
         sql = sql & " AND V.ESTADO = 0 " & vbCrLf
         sql = sql & " AND ISNULL((SELECT (M.CODVENTA) FROM MOVIASIENTOMOVI M WHERE M.CODVENTA = V.CODVENTA),0) = 0 " & vbCrLf
         sql = sql & " OPEN CURSORMOVIASIENTOMOVI " & vbCrLf
@@ -151,7 +152,6 @@ Partial Public Class IntegracionContable
         sql = sql & " END " & vbCrLf
         sql = sql & " CLOSE CURSORMOVIASIENTOMOVI " & vbCrLf
         sql = sql & " DEALLOCATE CURSORMOVIASIENTOMOVI " & vbCrLf
-        sql = sql & " SET @MES = MONTH(@FECHAVENTA) " & vbCrLf
         sql = sql & " END " & vbCrLf
 
         sql = sql & " IF @COLUMNA = 1  AND ROUND(@IMPORTE,0) > 0 " & vbCrLf
@@ -206,7 +206,7 @@ Partial Public Class IntegracionContable
         sql = sql & " " & condicionesCostos & " " & vbCrLf
         sql = sql & " AND CS.CUENTAMERCADERIA IS NOT NULL " & vbCrLf
         sql = sql & " AND CS.CUENTACOSTO IS NOT NULL " & vbCrLf
-        sql = sql & " AND MONTH(V.FECHAVENTA) = @MES " & vbCrLf
+        sql = sql & " AND YEAR(V.FECHAVENTA) * 100 + MONTH(V.FECHAVENTA) = @MES " & vbCrLf
         sql = sql & " AND V.ESTADO = 0 " & vbCrLf
         sql = sql & " AND ISNULL((SELECT (M.CODVENTA) FROM MOVIASIENTOMOVI M WHERE M.CODVENTA = V.CODVENTA),0) = 0 " & vbCrLf
         sql = sql & " OPEN CURSORMOVIASIENTOMOVI " & vbCrLf
@@ -240,7 +240,7 @@ Partial Public Class IntegracionContable
                 cantidad = dr.Item("CONTADOR")
 
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
             End Try
@@ -262,8 +262,8 @@ Partial Public Class IntegracionContable
 
             Try
                 myTrans.Rollback("IntegracionCostoVenta")
-            Catch ex1 As SqlException
-                If myTrans.Connection IsNot Nothing Then
+            Catch ex1 As Exception
+                If myTrans IsNot Nothing AndAlso myTrans.Connection IsNot Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             Finally
