@@ -150,8 +150,11 @@ Partial Public Class Ventas
               "WHERE V.CODVENTA = " & codigo_de_busqueda & " AND V.ESTADO <> 5 "
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
@@ -184,6 +187,7 @@ Partial Public Class Ventas
             dr = cmd.ExecuteReader
             Return dr
         Catch ex As Exception
+            ser.Cerrar(cnn)
             MsgBox(ex.ToString)
         Finally
 
@@ -285,13 +289,13 @@ Partial Public Class Ventas
               "FROM VENTASCONFIG V " &
               "WHERE V.CODEMPRESA = " & Codigo_Empresa & ""
 
-        ' The empty Catch swallows any error, and the function then returns Nothing.
+        ' The Catch closes the connection and swallows any error, and the function then returns Nothing.
         Try
             cmd = New SqlCommand(sql, cnn)
             dr = cmd.ExecuteReader
             Return dr
         Catch e As Exception
-
+            ser.Cerrar(cnn)
         Finally
 
         End Try
@@ -337,14 +341,14 @@ Partial Public Class Ventas
         sql = ""
         sql = "SELECT ISNULL(PS.CANTIDAD,0) AS CANTIDAD " &
               "FROM PRODUCTOSUCURSAL PS, SUCURSAL S WHERE PS.CODPRODUCTO = " & codigo_de_producto & " AND PS.CODSUCURSAL = " & codigo_sucursal & " AND PS.CODSUCURSAL = S.CODSUCURSAL "
-        ' The empty Catch turns any error into a Nothing result.
+        ' The Catch closes the connection and turns any error into a Nothing result.
         Try
             cmd = New SqlCommand(sql, cnn)
             dr = cmd.ExecuteReader
 
             Return dr
         Catch
-
+            ser.Cerrar(cnn)
         Finally
 
         End Try
@@ -375,6 +379,7 @@ Partial Public Class Ventas
             ser.Cerrar(cnn)
             Return ds
         Catch ex As Exception
+            ser.Cerrar(cnn)
             MsgBox(ex.ToString)
         Finally
 
@@ -405,6 +410,7 @@ Partial Public Class Ventas
             ser.Cerrar(cnn)
             Return ds
         Catch ex As Exception
+            ser.Cerrar(cnn)
             MsgBox(ex.ToString)
         Finally
 
