@@ -101,11 +101,11 @@ Partial Public Class Ventas
                   "SET @NUMSUCURSAL = @pNumSucursal" + vbCrLf + _
                   "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)) SET @CONDICION = 10 " + vbCrLf + _
                   "SET @NROTIMBRADO = @pNroTimbrado " + vbCrLf + _
-                  "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D " + vbCrLf + _
+                  "SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D " + vbCrLf + _
                   "WHERE D.CODEMPRESA = " & codEmpresa & " " + vbCrLf + _
                   "AND D.CODSUCURSAL = " & codSucursal & " " + vbCrLf + _
                   "AND D.IP = @pIp " + vbCrLf + _
-                  "AND D.CODCOMPROBANTE = " & codCompro & ") " + vbCrLf + _
+                  "AND D.CODCOMPROBANTE = " & codCompro & "), 1) " + vbCrLf + _
                   "WHILE @CONDICION = 10 " + vbCrLf + _
                   vbTab & "BEGIN " + vbCrLf + _
                   "       SET @NUMEROCOMPROBANTE1 = @NUMSUCURSAL + @NROTIMBRADO + REPLICATE('0', 7 - LEN(@NUMORDEN)) + RTRIM(@NUMORDEN) " + vbCrLf + _
