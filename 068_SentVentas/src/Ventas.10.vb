@@ -56,11 +56,11 @@ Partial Public Class Ventas
             & "SET @CONDICION = 10 " & vbCrLf _
             & "SET @NROTIMBRADO = @PUNTOEXPEDICION " & vbCrLf _
             & "SET @TIMBRADO = (SELECT NROTIMBRADO FROM DETPC WHERE CODSUCURSAL = " & codSucursal & " AND CODEMPRESA = " & codEmpresa & "AND CODCOMPROBANTE = " & codComprobante & " AND IP = " & codigo_ip & ") " & vbCrLf _
-            & "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D " & vbCrLf _
+            & "SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO + 1,1) AS ULTIMO FROM DETPC D " & vbCrLf _
             & "WHERE D.CODEMPRESA = " & codEmpresa & " " & vbCrLf _
             & "AND D.CODSUCURSAL = " & codSucursal & " " & vbCrLf _
             & "AND D.IP = @IP " & vbCrLf _
-            & "AND D.CODCOMPROBANTE = " & codCompro & ") " & vbCrLf _
+            & "AND D.CODCOMPROBANTE = " & codCompro & "), 1) " & vbCrLf _
             & "WHILE @CONDICION = 10 " & vbCrLf _
             & vbTab & "BEGIN " & vbCrLf _
             & "       SET @NUMEROCOMPROBANTE1 = @NUMSUCURSAL + @NROTIMBRADO + REPLICATE('0', 7 - LEN(@NUMORDEN)) + RTRIM(@NUMORDEN) " & vbCrLf _
