@@ -378,11 +378,11 @@ Partial Public Class Ventas
                 Dim valorInicio As Object = fecInicio
                 Dim valorFin As Object = fecFin
 
-                If dtVentaGarantia.Rows(i)("FECINIGARANTIA") = "" Then
+                If fecInicio = "" Then
                     valorInicio = DBNull.Value
                 End If
 
-                If dtVentaGarantia.Rows(i)("FECFINGARANTIA") = "" Then
+                If fecFin = "" Then
                     valorFin = DBNull.Value
                 End If
 
@@ -390,7 +390,7 @@ Partial Public Class Ventas
                 ' The key is the current maximum plus one, computed in the same batch as the
                 ' insert. On an empty table the first key is 1.
                 sql = "DECLARE @CODVTAGARANTIA NUMERIC(18) " &
-                    vbCrLf & "SET @CODVTAGARANTIA = (SELECT ISNULL(MAX(CODVTAGARANTIA), 0) + 1 FROM VENTASGARANTIA)" &
+                    vbCrLf & "SET @CODVTAGARANTIA = (SELECT ISNULL(MAX(CODVTAGARANTIA), 0) + 1 FROM VENTASGARANTIA WITH (UPDLOCK, HOLDLOCK))" &
                     vbCrLf & "INSERT INTO VENTASGARANTIA(CODVTAGARANTIA, CODVENTA, CODPRODUCTO, CODEMPRESA, " &
                     vbCrLf & "SERIE, GARANTIA, TIPOGARANTIA, FECINIGARANTIA, FECFINGARANTIA, CODUSUARIO, " &
                     vbCrLf & "FECGRA, CODCLIENTEMAYORISTA, CODCLIENTEFINAL)" &
@@ -464,11 +464,13 @@ Partial Public Class Ventas
         sql = ""
         sql = "select codventa" & " from ventas V where V.codempresa = " & codigo_empresa & " and V.ESTADO <> 5 " 'V.ESTADO NO SEA IGUAL A ANULADO
 
-        da = New SqlClient.SqlDataAdapter(sql, cnn)
-        ds = New DataSet()
-        da.Fill(ds)
-
-        ser.Cerrar(cnn)
+        Try
+            da = New SqlClient.SqlDataAdapter(sql, cnn)
+            ds = New DataSet()
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
         Return ds
 
@@ -487,11 +489,13 @@ Partial Public Class Ventas
             " where V.codempresa = " & codigo_empresa & " and V.ESTADO <> 5  AND ISNULL(TC.ELECTRONICO,0) = 1" &
             " ORDER BY CODVENTA DESC " 'V.ESTADO NO SEA IGUAL A ANULADO
 
-        da = New SqlClient.SqlDataAdapter(sql, cnn)
-        ds = New DataSet()
-        da.Fill(ds)
-
-        ser.Cerrar(cnn)
+        Try
+            da = New SqlClient.SqlDataAdapter(sql, cnn)
+            ds = New DataSet()
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
         Return ds
 
@@ -508,11 +512,13 @@ Partial Public Class Ventas
         ' exactly.
         sql = "select codventa" & " from ventas V where V.codempresa = " & codigo_empresa & " and V.ESTADO NOT IN(1,5) AND V.ENTREGADO = " & entregado
 
-        da = New SqlClient.SqlDataAdapter(sql, cnn)
-        ds = New DataSet()
-        da.Fill(ds)
-
-        ser.Cerrar(cnn)
+        Try
+            da = New SqlClient.SqlDataAdapter(sql, cnn)
+            ds = New DataSet()
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
         Return ds
 
@@ -531,9 +537,11 @@ Partial Public Class Ventas
         ' The branch is sent as a parameter. Nothing is sent as an empty string, not NULL.
         da.SelectCommand.Parameters.AddWithValue("@codsucpertenece", If(codSucPertenece, ""))
         ds = New DataSet()
-        da.Fill(ds)
-
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
         Return ds
 
@@ -554,8 +562,11 @@ Partial Public Class Ventas
         da = New SqlDataAdapter(sql, cnn)
         da.SelectCommand.Parameters.AddWithValue("@CODSUCURSAL", codSucPertenece)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
@@ -574,8 +585,11 @@ Partial Public Class Ventas
         da = New SqlDataAdapter(sql, cnn)
         da.SelectCommand.Parameters.AddWithValue("@CODSUCURSAL", codSucPertenece)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
 
     End Function
