@@ -510,9 +510,11 @@ Partial Public Class Ventas
                     importeGs = importeGs.Replace(",", ".")
                     sql = ""
                     sql = "INSERT CAJATARJETAS(CODFORMACOBRO, CODINGRESO, CODTARJETA, NUMTARJETA, IMPORTE, ESTADO, CODMONEDA, COTIZACION1, COTIZACION2) " &
-                          "VALUES(" & codFOrmaCobroCheque & ", " & codCobrado & ", " & dtTarjeta.Rows(i).Item("CodTarjeta") & ", " & dtTarjeta.Rows(i).Item("Numero") & ", " &
+                          "VALUES(" & codFOrmaCobroCheque & ", " & codCobrado & ", " & dtTarjeta.Rows(i).Item("CodTarjeta") & ", @NUMTARJETA, " &
                                       importeGs & ", 0, " & rowFPCobro.Item("CodMoneda") & ", " & "" & cotizacionReferenciaDev & ", " & "" & cotizacion & ")"
                     comando.CommandText = sql
+                    comando.Parameters.Clear()
+                    comando.Parameters.AddWithValue("@NUMTARJETA", "" & dtTarjeta.Rows(i).Item("Numero"))
                     comando.ExecuteNonQuery()
                 Next
 
@@ -535,9 +537,11 @@ Partial Public Class Ventas
                     importeGs = importeGs.Replace(",", ".")
                     sql = ""
                     sql = "INSERT CAJANOTACREDITO(CODFORMACOBRO, CODINGRESO, CODCOMPROBANTE, NUMNOTACREDITO, IMPORTE, ESTADO, CODMONEDA, COTIZACION1, COTIZACION2) " &
-                          "VALUES(" & codFOrmaCobroCheque & ", " & codCobrado & ", " & codVentaNotaCredito & ", " & dtNotaCredito.Rows(i).Item("Numero") & ", " &
+                          "VALUES(" & codFOrmaCobroCheque & ", " & codCobrado & ", " & codVentaNotaCredito & ", @NUMNOTACREDITO, " &
                                       importeGs & ", 0, " & rowFPCobro.Item("CodMoneda") & ", " & "" & cotizacionReferenciaDev & ", " & "" & cotizacion & ")"
                     comando.CommandText = sql
+                    comando.Parameters.Clear()
+                    comando.Parameters.AddWithValue("@NUMNOTACREDITO", "" & dtNotaCredito.Rows(i).Item("Numero"))
                     comando.ExecuteNonQuery()
                 Next
             End If
