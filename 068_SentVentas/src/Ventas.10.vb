@@ -503,13 +503,15 @@ Partial Public Class Ventas
                           "VALUES(" & linea & ", " &
                           CodigoIngreso & ", " &
                           dtTarjeta.Rows(i).Item("CodTarjeta") & ", " &
-                          "" & dtTarjeta.Rows(i).Item("Numero") & ", " &
+                          "@NUMTARJETA, " &
                           importe & ", 0, " &
                           fila.Item("CodMoneda") & ", " &
                           "" & cot1 & ", " &
                           cot2 & ")"
                     sqlcmd.CommandText = sql
+                    sqlcmd.Parameters.AddWithValue("@NUMTARJETA", Convert.ToString(dtTarjeta.Rows(i).Item("Numero")))
                     sqlcmd.ExecuteNonQuery()
+                    sqlcmd.Parameters.Clear()
                 Next
                 Dim Comprobante As Int64
                 Comprobante = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NCREDITO", 1, codEmpresa)
@@ -535,13 +537,15 @@ Partial Public Class Ventas
                           "VALUES(" & linea & ", " &
                           CodigoIngreso & ", " &
                           Comprobante & ", " &
-                          "" & dtNotaCredito.Rows(i).Item("Numero") & ", " &
+                          "@NUMNOTACREDITO, " &
                           importe & ", 0, " &
                           fila.Item("CodMoneda") & ", " &
                           "" & cot1 & ", " &
                           cot2 & ")"
                     sqlcmd.CommandText = sql
+                    sqlcmd.Parameters.AddWithValue("@NUMNOTACREDITO", Convert.ToString(dtNotaCredito.Rows(i).Item("Numero")))
                     sqlcmd.ExecuteNonQuery()
+                    sqlcmd.Parameters.Clear()
                 Next
 
             End If
