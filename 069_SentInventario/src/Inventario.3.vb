@@ -45,7 +45,7 @@ Partial Public Class Inventario
             " WHERE(VD.CODPRODUCTO = ID.CODPRODUCTO And V.CODEMPRESA = " & codigo_empresa & ") " & _
             " AND VD.CODVENTA = V.CODVENTA AND V.ESTADO = 0 AND V.CODSUCURSAL = " & codigo_sucursal & "), 0) " & _
             " - ISNULL((SELECT SUM (VD.CANTIDAD) AS ENTREGADATOTAL FROM VENTASENTREGA VD, ventas V WHERE VD.CODPRODUCTO =  ID.CODPRODUCTO " & _
-            " AND V.CODVENTA=VD.CODVENTA AND V.CODEMPRESA = " & codigo_empresa & " AND V.CODSUCURSAL = " & codigo_sucursal & "),0) " & _
+            " AND V.CODVENTA=VD.CODVENTA AND V.ESTADO = 0 AND V.CODEMPRESA = " & codigo_empresa & " AND V.CODSUCURSAL = " & codigo_sucursal & "),0) " & _
             " AS PENDIENTE, " & _
             " max(p.costopp) " & _
             " AS COSTOPPALCIERRE FROM INVENTARIO I INNER JOIN INVENTARIODETALLE ID ON I.CODINVENTARIO = ID.CODINVENTARIO INNER JOIN PRODUCTOS P ON ID.CODPRODUCTO = P.CODPRODUCTO" &
@@ -330,13 +330,13 @@ Partial Public Class Inventario
               " ISNULL((SELECT SUM (VD.CANTIDADVENTA) FROM VENTASDETALLE VD, ventas v " & _
               " WHERE VD.CODPRODUCTO = ID.CODPRODUCTO And V.CODEMPRESA = " & codigo_empresa & "  AND VD.CODVENTA = V.CODVENTA AND V.ESTADO = 0 AND V.CODSUCURSAL = " & codigo_sucursal & "), 0) " & _
               " - ISNULL((SELECT SUM (VD.CANTIDAD) AS ENTREGADATOTAL FROM VENTASENTREGA VD, ventas V WHERE VD.CODPRODUCTO = " & _
-              " ID.CODPRODUCTO  AND V.CODVENTA=VD.CODVENTA AND V.CODEMPRESA = " & codigo_empresa & " AND  V.CODSUCURSAL = " & codigo_sucursal & "),0) " & _
+              " ID.CODPRODUCTO  AND V.CODVENTA=VD.CODVENTA AND V.ESTADO = 0 AND V.CODEMPRESA = " & codigo_empresa & " AND  V.CODSUCURSAL = " & codigo_sucursal & "),0) " & _
               " AS PENDIENTE, " & _
               " SUM(ID.cantidad) - " & _
               "  (ISNULL((SELECT SUM (VD.CANTIDADVENTA) FROM VENTASDETALLE VD, ventas v " & _
               " WHERE(VD.CODPRODUCTO = ID.CODPRODUCTO And V.CODEMPRESA = " & codigo_empresa & ")  AND VD.CODVENTA = V.CODVENTA AND V.ESTADO = 0 AND V.CODSUCURSAL = " & codigo_sucursal & "), 0) " & _
               " - ISNULL((SELECT SUM (VD.CANTIDAD)" & _
-              " AS ENTREGADATOTAL FROM VENTASENTREGA VD, ventas V WHERE VD.CODPRODUCTO =  ID.CODPRODUCTO  AND V.CODVENTA=VD.CODVENTA AND V.CODEMPRESA = " & codigo_empresa & " AND  V.CODSUCURSAL = " & codigo_sucursal & "),0)) " & _
+              " AS ENTREGADATOTAL FROM VENTASENTREGA VD, ventas V WHERE VD.CODPRODUCTO =  ID.CODPRODUCTO  AND V.CODVENTA=VD.CODVENTA AND V.ESTADO = 0 AND V.CODEMPRESA = " & codigo_empresa & " AND  V.CODSUCURSAL = " & codigo_sucursal & "),0)) " & _
               " AS CANTIDADMENOSPENDIENTE, " & _
               " max(p.costopp) " & _
               " AS COSTOPPALCIERRE " & _
@@ -370,7 +370,7 @@ Partial Public Class Inventario
               " WHERE VD.CODPRODUCTO = ID.CODPRODUCTO And V.CODEMPRESA = " & codigo_empresa & "  AND VD.CODVENTA = V.CODVENTA AND V.ESTADO = 0 " & _
               " AND V.CODSUCURSAL = " & codigo_sucursal & "), 0) " & _
               " - ISNULL((SELECT SUM (VD.CANTIDAD) AS ENTREGADATOTAL " & _
-              " FROM VENTASENTREGA VD, ventas V WHERE VD.CODPRODUCTO =  ID.CODPRODUCTO  AND V.CODVENTA = VD.CODVENTA " & _
+              " FROM VENTASENTREGA VD, ventas V WHERE VD.CODPRODUCTO =  ID.CODPRODUCTO  AND V.CODVENTA = VD.CODVENTA AND V.ESTADO = 0 " & _
               " AND V.CODEMPRESA = " & codigo_empresa & " " & _
               " AND  V.CODSUCURSAL = " & codigo_sucursal & "),0) " & _
               " AS PENDIENTE, " & _
@@ -381,7 +381,7 @@ Partial Public Class Inventario
               " AND V.CODSUCURSAL = " & codigo_sucursal & "), 0) " & _
               " - ISNULL((SELECT SUM (VD.CANTIDAD) AS ENTREGADATOTAL " & _
               " FROM VENTASENTREGA VD, ventas V WHERE VD.CODPRODUCTO =  ID.CODPRODUCTO " & _
-              " AND V.CODVENTA = VD.CODVENTA " & _
+              " AND V.CODVENTA = VD.CODVENTA AND V.ESTADO = 0 " & _
               " AND V.CODEMPRESA = " & codigo_empresa & " " & _
               " AND  V.CODSUCURSAL = " & codigo_sucursal & "),0)) " & _
               " AS CANTIDADMENOSPENDIENTE, " & _
