@@ -83,7 +83,7 @@ Partial Public Class Inventario
                 " V.CODSUCURSAL = " & codigo_sucursal & "), 0) " & vbCrLf & _
                 " - ISNULL((SELECT SUM (VD.CANTIDAD) AS ENTREGADATOTAL " & vbCrLf & _
                 " FROM VENTASENTREGA VD, ventas V WHERE VD.CODPRODUCTO =  ID.CODPRODUCTO " & vbCrLf & _
-                " AND V.CODVENTA=VD.CODVENTA AND V.CODEMPRESA = " & codigo_empresa & vbCrLf & _
+                " AND V.CODVENTA=VD.CODVENTA AND V.ESTADO = 0 AND V.CODEMPRESA = " & codigo_empresa & vbCrLf & _
                 " AND V.CODSUCURSAL = " & codigo_sucursal & "),0) " & vbCrLf & _
                 " AS PENDIENTE, " & vbCrLf & _
                 " max(p.costopp) " & vbCrLf & _
