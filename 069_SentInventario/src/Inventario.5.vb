@@ -49,7 +49,7 @@ Partial Public Class Inventario
                     " AND V.ESTADO = 0 AND V.CODSUCURSAL = " & codigo_sucursal & "), 0) " & _
                     " - ISNULL((SELECT SUM (VD.CANTIDAD) AS ENTREGADATOTAL FROM VENTASENTREGA VD, ventas V" & _
                     " WHERE VD.CODPRODUCTO =  ID.CODPRODUCTO " & _
-                    " AND V.CODVENTA=VD.CODVENTA AND V.CODEMPRESA = " & codigo_empresa & _
+                    " AND V.CODVENTA=VD.CODVENTA AND V.ESTADO = 0 AND V.CODEMPRESA = " & codigo_empresa & _
                     " AND V.CODSUCURSAL = " & codigo_sucursal & "),0) " & _
                     " AS PENDIENTE, " & _
                     " max(p.costopp)  AS COSTOPPALCIERRE " & _
