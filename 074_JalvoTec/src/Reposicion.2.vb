@@ -33,7 +33,7 @@ Partial Public Class Reposicion
                   "WHILE @CONDICION = 10 " & _
                   "BEGIN " & _
                   "SELECT @EXISTE=ISNULL(MAX(CODREPOSICION),0) FROM REPOSICION " & _
-                  "WHERE NUMREPOSICION = @NUMORDEN AND CODCOMPROBANTE = " & TipoComprobante & " AND CODSUCURSAL = " & SucursalDestino & " " & _
+                  "WHERE NUMREPOSICION = @NUMORDEN AND CODCOMPROBANTE = " & TipoComprobante & " AND SUCURSALDESTINO = " & SucursalDestino & " " & _
                   "IF @EXISTE = 0 " & _
                   "BEGIN " & _
                   "SET @NUMEROCOMPROBANTE = @NUMORDEN " & _
