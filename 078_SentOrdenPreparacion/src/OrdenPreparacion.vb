@@ -220,6 +220,7 @@ Public Class OrdenPreparacion
 
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                ser.Cerrar(cnn)
                 Return 0
             End Try
         End If
@@ -240,6 +241,7 @@ Public Class OrdenPreparacion
         auditoria.InsertarMovimiento("Carga Orden Preparacion", sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", SucCodigo, codEmpresa, True), "CODVENTA N° : " & codVenta & " ", CodigoPreparada, sentFuncion.Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA", 0, codEmpresa, True), 0, 0, Now.ToShortDateString, Now.ToShortDateString, "", 0, detalles.Rows.Count, 0, 1, 0, codUsuario, codEmpresa, cmd)
 
         myTrans.Commit()
+        ser.Cerrar(cnn)
         Return CodigoPreparada
     End Function
     Public Function insertaroRIGINAL(ByVal codVenta As Long, ByVal codEmpresa As Long, ByVal SucCodigo As Long, _
@@ -393,6 +395,7 @@ Public Class OrdenPreparacion
                         End If
                     Catch ex As SqlException
                         MsgBox(ex.ToString)
+                        ser.Cerrar(cnn)
                         Return False
                     End Try
                 End If
@@ -403,6 +406,7 @@ Public Class OrdenPreparacion
             Return False
         Else
             myTrans.Commit()
+            ser.Cerrar(cnn)
             Return True
         End If
     End Function
@@ -518,6 +522,7 @@ Public Class OrdenPreparacion
                              Optional ByVal CodSucursal As String = "") As Boolean
         cnn = ser.Abrir
         myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "EliminarOrden")
+        cmd = New SqlCommand
         cmd.Connection = cnn
         cmd.Transaction = myTrans
         cmd.Parameters.Clear()
@@ -533,7 +538,7 @@ Public Class OrdenPreparacion
             End Select
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
-            auditoria.InsertarMovimiento("Eliminar Orden Preparacion", sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", 7, codEmpresa, True), "CODVENTA N° : " & CodVenta & " ", numOrden, sentFuncion.Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA", 0, codEmpresa, True), 0, 0, Now.ToShortDateString, Now.ToShortDateString, " ", 0, 0, 0, 0, 1, codUsuario, codEmpresa, cmd)
+            auditoria.InsertarMovimiento("Eliminar Orden Preparacion", sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", If(CodSucursal = "", "7", CodSucursal), codEmpresa, True), "CODVENTA N° : " & CodVenta & " ", numOrden, sentFuncion.Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA", 0, codEmpresa, True), 0, 0, Now.ToShortDateString, Now.ToShortDateString, " ", 0, 0, 0, 0, 1, codUsuario, codEmpresa, cmd)
 
             myTrans.Commit()
         Catch ex As SqlException
@@ -1192,7 +1197,7 @@ Public Class OrdenPreparacion
             "ORDER BY NUMLINEA /*ORDER BY VD.LINEANUMERO*/ " & vbCrLf
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -1349,12 +1354,13 @@ Public Class OrdenPreparacion
                 Dim entre = dr("ENTREGADATOTAL")
                 Return entre
             Catch ex As Exception
+                MsgBox(ex.ToString)
             Finally
                 dr.Close()
                 ser.Cerrar(cnn)
             End Try
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         End Try
     End Function
     Public Function Producto_TotalOrdenAL19032019(ByVal codigo_venta As Long, ByVal codigo_de_producto As Long, ByVal CodEmpresa As Long) As String
@@ -1534,6 +1540,8 @@ Public Class OrdenPreparacion
             While dr.Read
                 cant1 = dr("PENDIENTE")
             End While
+            dr.Close()
+            ser.Cerrar(cnn)
             Return cant1
 
         Catch ex As Exception
@@ -1705,6 +1713,7 @@ Public Class OrdenPreparacion
                 ultimo = dr("ULTIMO")
             End While
         Catch ex As Exception
+            Throw
         Finally
             dr.Close()
             ser.Cerrar(cnn)
@@ -1769,7 +1778,7 @@ Public Class OrdenPreparacion
             cmd.Parameters.AddWithValue("@CODCOMPROBANTE", If(codigo_comprobante, ""))
             dr = cmd.ExecuteReader
             While dr.Read
-                apagar = Math.Round(dr("CANTIDAD"), 2)
+                apagar = apagar + Math.Round(dr("CANTIDAD"), 2)
             End While
             Return apagar
 
