@@ -194,7 +194,7 @@ Partial Public Class OrdenPreparacion
             msg.lblMensaje.Text = "Desea eliminar las preparaciones de este comprobante,se borrará todo el historial"
             msg.ShowDialog()
             If msg.DialogResult = Windows.Forms.DialogResult.Yes Then
-                If sentOrdenPreparacion.Eliminar(Val(TextBox4.Tag), 0, 1, EmpCodigo, 0, TextBox29.Text, "", "") Then
+                If sentOrdenPreparacion.Eliminar(Val(TextBox4.Tag), 0, 1, EmpCodigo, 0, TextBox29.Text, "", SucCodigo) Then
                     Mensaje("Registro eliminado correctamente")
                     limpiar()
                     CargarDatos = True
@@ -221,7 +221,7 @@ Partial Public Class OrdenPreparacion
         If msg.DialogResult = Windows.Forms.DialogResult.Yes Then
             ' This uses the same call and arguments as Eliminar, without the RadioButton1 check or
             ' the GroupBox3 and Panel2 changes.
-            If sentOrdenPreparacion.Eliminar(Val(TextBox4.Tag), 0, 1, EmpCodigo, 0, TextBox29.Text, "", "") Then
+            If sentOrdenPreparacion.Eliminar(Val(TextBox4.Tag), 0, 1, EmpCodigo, 0, TextBox29.Text, "", SucCodigo) Then
                 Mensaje("Registro eliminado correctamente")
                 limpiar()
                 CargarDatos = True
