@@ -392,7 +392,7 @@ Partial Public Class OrdenPreparacionJefe
                 ' This deletes every preparation linked to the sale in TextBox4.Tag, not just the
                 ' order shown.
                 If sentOrdenPreparacion.Eliminar(Val(TextBox4.Tag), 0, 1, Principal.EmpCodigo, 0,
-                                                 TextBox29.Text, "", "") Then
+                                                 TextBox29.Text, "", Principal.SucCodigo) Then
                     Mensaje("Registro eliminado correctamente")
                     limpiar()
                     CargarDatos = True
@@ -426,7 +426,7 @@ Partial Public Class OrdenPreparacionJefe
             InvPer.ShowDialog()
             If InvPer.DialogResult = Windows.Forms.DialogResult.Yes Then
 
-                If sentOrdenPreparacion.Eliminar(Val(TextBox4.Tag), 0, 1, Principal.EmpCodigo, Principal.UsuCodigo, 0, TextBox29.Text.Trim, "") Then
+                If sentOrdenPreparacion.Eliminar(Val(TextBox4.Tag), 0, 1, Principal.EmpCodigo, Principal.UsuCodigo, 0, TextBox29.Text.Trim, Principal.SucCodigo) Then
                     Mensaje("Registro eliminado correctamente")
                     limpiar()
                     CargarDatos = True
