@@ -888,7 +888,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 contador = dr("CONTADOR")
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
             End Try
@@ -908,8 +908,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("IntegracionVentasDevol")
-            Catch ex2 As SqlClient.SqlException
-                If myTrans.Connection Is Nothing = False Then
+            Catch ex2 As Exception
+                If myTrans IsNot Nothing AndAlso myTrans.Connection Is Nothing = False Then
                     resultado = "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             Finally
