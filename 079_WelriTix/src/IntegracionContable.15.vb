@@ -251,8 +251,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("IntegracionTransferencias")
-            Catch excepcion2 As SqlException
-                If myTrans.Connection IsNot Nothing Then
+            Catch excepcion2 As Exception
+                If myTrans IsNot Nothing AndAlso myTrans.Connection IsNot Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             End Try
