@@ -250,7 +250,7 @@ Partial Public Class IntegracionContable
                 vcantidad = CType(dr.Item("CONTADOR"), Long)
 
             Catch ex As Exception
-
+                Throw
             Finally
 
                 dr.Close()
