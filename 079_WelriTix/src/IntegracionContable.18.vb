@@ -510,6 +510,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 contador = CLng(dr("CONTADOR"))
             Catch ex As Exception
+                Throw
             Finally
                 dr.Close()
             End Try
