@@ -68,7 +68,7 @@ Partial Public Class IntegracionContable
                 cuentaD = dr("CUENTADEBE")
 
                 If Not dr("CODTIPOGASTODET") = 0 Then codTipoGastoDet = dr("CODTIPOGASTODET")
-                If Not dr("CODCENTRO") = 0 Then cenCosto = dr("CODCENTRO")
+                If Not dr("CODCENTRO") = 0 Then cenCosto = dr("CODCENTRO") Else cenCosto = 0
 
                 comentarioD = "Nº: " & AllTrim(dr("NUMCOMPROBANTE")) & " - " & dr("PROVEEDOR")
                 comentarioH = "Nº: " & AllTrim(dr("NUMCOMPROBANTE")) & " - " & dr("PROVEEDOR")
