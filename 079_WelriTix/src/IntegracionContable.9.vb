@@ -162,6 +162,8 @@ Partial Public Class IntegracionContable
 
                 If Not dr("CODCENTRO") = 0 Then
                     cenCosto = dr("CODCENTRO")
+                Else
+                    cenCosto = 0
                 End If
 
                 numcomproAux = dr("NUMCOMPROBANTE")
