@@ -498,7 +498,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 cont = dr.Item("CONTADOR")
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
             End Try
