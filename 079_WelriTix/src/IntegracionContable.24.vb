@@ -309,8 +309,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("Cheques")
-            Catch ex2 As SqlException
-                If Not myTrans.Connection Is Nothing Then
+            Catch ex2 As Exception
+                If myTrans IsNot Nothing AndAlso Not myTrans.Connection Is Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             Finally
