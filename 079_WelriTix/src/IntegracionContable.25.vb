@@ -992,7 +992,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 contador = CType(dr("CONTADOR"), Long)
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
             End Try
@@ -1014,8 +1014,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("IntegracionDevolucion")
-            Catch ex1 As SqlException
-                If Not myTrans.Connection Is Nothing Then
+            Catch ex1 As Exception
+                If myTrans IsNot Nothing AndAlso Not myTrans.Connection Is Nothing Then
                     DevolucionesDeVentas = "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                     Exit Function
                 End If
