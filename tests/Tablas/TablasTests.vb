@@ -183,10 +183,30 @@ Public Class TablasTests
             p.cmdNuevo.PerformClick()
             p.TextBox1.Text = "G1"
             p.TextBox2.Text = "IMPORTACION"
-            CType(p.DataGridView1.DataSource, DataTable).Rows.Add("01", "FLETE")
+            p.DataGridView1.Rows.Add("01", "FLETE")
             p.cmdGrabar.PerformClick()
             Assert.Equal("FLETE", Valor("SELECT D.DESTIPOGASTODET FROM TIPOGASTODET D INNER JOIN TIPOGASTO T ON T.CODTIPOGASTO = D.CODTIPOGASTO WHERE T.NUMTIPOGASTO = 'G1' AND D.NUMTIPOGASTODET = '01'"))
-            Assert.Equal(1, p.DataGridView1.Rows.Count)
+            Assert.Equal(2, p.DataGridView1.Rows.Count) ' the saved line and the row for a new one
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GastoContable_DosLineasUnaConElNumeroDeLaDeOtroTipo_SeGraban()
+        Valor("INSERT INTO TIPOGASTO (CODTIPOGASTO, NUMTIPOGASTO, DESTIPOGASTO, CODEMPRESA) VALUES (80, 'G8', 'FLETES', 1)")
+        Valor("INSERT INTO TIPOGASTODET (CODTIPOGASTODET, CODTIPOGASTO, NUMTIPOGASTODET, DESTIPOGASTODET, CODEMPRESA) VALUES (80, 80, '07', 'SEGURO', 1)")
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim p = CType(Sesion.Pulsar("GastoContableToolStripMenuItem"), TipoGasto)
+            p.cmdNuevo.PerformClick()
+            p.TextBox1.Text = "G9"
+            p.TextBox2.Text = "ADUANA"
+            p.DataGridView1.Rows.Add("07", "DESPACHO")
+            p.DataGridView1.Rows.Add("08", "ALMACEN")
+            p.cmdGrabar.PerformClick()
+            Assert.Equal("DESPACHO", Valor("SELECT D.DESTIPOGASTODET FROM TIPOGASTODET D INNER JOIN TIPOGASTO T ON T.CODTIPOGASTO = D.CODTIPOGASTO WHERE T.NUMTIPOGASTO = 'G9' AND D.NUMTIPOGASTODET = '07'"))
+            Assert.Equal("SEGURO", Valor("SELECT DESTIPOGASTODET FROM TIPOGASTODET WHERE CODTIPOGASTODET = 80"))
+            Assert.Equal("ALMACEN", Valor("SELECT D.DESTIPOGASTODET FROM TIPOGASTODET D INNER JOIN TIPOGASTO T ON T.CODTIPOGASTO = D.CODTIPOGASTO WHERE T.NUMTIPOGASTO = 'G9' AND D.NUMTIPOGASTODET = '08'"))
             Principal.MDI.Dispose()
         End Using
     End Sub
