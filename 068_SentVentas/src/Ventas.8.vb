@@ -465,7 +465,7 @@ Partial Public Class Ventas
             da = New SqlDataAdapter(cmd)
             da.Fill(dtProducto)
         Catch ex As Exception
-
+            Throw
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -489,7 +489,8 @@ Partial Public Class Ventas
                 & "ISNULL(PR.PRECIOVENTA,0) AS PRECIOVENTA " _
                 & "FROM PRECIO PR " _
                 & "WHERE PR.CODPRODUCTO = " & codigo_de_producto & " " _
-                & "AND PR.CODEMPRESA = @EMPRE "
+                & "AND PR.CODEMPRESA = @EMPRE " _
+                & "AND PR.CODSUCURSAL = @SUCU "
         Else
             sql = "SELECT PR.CODPRODUCTO, " _
                     & "PR.CODTIPOCLIENTE, " _
