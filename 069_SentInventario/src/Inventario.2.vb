@@ -220,6 +220,7 @@ Partial Public Class Inventario
 
                 End While
                 dr2.Close()
+                ser.Cerrar(cnn)
 
                 'CABECERA** INVENTARIO
                 Dim dr4 As SqlDataReader
