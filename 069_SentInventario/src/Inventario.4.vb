@@ -25,6 +25,7 @@ Partial Public Class Inventario
 
         cnn = New SqlConnection
         cnn = ser.Abrir
+        Dim cnnTran As SqlConnection = cnn
         Dim cm As SqlCommand = cnn.CreateCommand
         Dim tr As SqlTransaction
         tr = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "CierreInventario")
@@ -490,6 +491,7 @@ Partial Public Class Inventario
 
         Finally
             ser.Cerrar(cnn)
+            If cnnTran IsNot cnn Then ser.Cerrar(cnnTran)
         End Try
     End Function
 
