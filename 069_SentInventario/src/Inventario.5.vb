@@ -17,6 +17,7 @@ Partial Public Class Inventario
         cnn = New SqlConnection
         cmd2 = New SqlCommand
         cnn = ser.Abrir()
+        Dim cnnTran As SqlConnection = cnn
 
         'transaccion
         Dim trans As SqlTransaction = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "CierreInventario")
@@ -472,6 +473,7 @@ Partial Public Class Inventario
             resultado = 1
         Finally
             ser.Cerrar(cnn)
+            If cnnTran IsNot cnn Then ser.Cerrar(cnnTran)
         End Try
         Return resultado
     End Function
