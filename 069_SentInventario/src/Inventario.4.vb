@@ -453,6 +453,7 @@ Partial Public Class Inventario
                     cmd1.ExecuteNonQuery()
 
                 Loop
+                ser.Cerrar(cnn)
 
                 ' Every header returned for the branch and company is marked closed (ESTADO 1),
                 ' which also takes it out of the first query next time.
@@ -491,6 +492,7 @@ Partial Public Class Inventario
 
         Finally
             ser.Cerrar(cnn)
+            ser1.Cerrar(cnn1)
             If cnnTran IsNot cnn Then ser.Cerrar(cnnTran)
         End Try
     End Function
