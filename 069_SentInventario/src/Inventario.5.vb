@@ -442,6 +442,7 @@ Partial Public Class Inventario
 
                 End While
                 dr1.Close()
+                ser.Cerrar(cnn)
 
                 Dim dr3 As SqlDataReader = LeerInventarioGeneralCabecera(codigo_empresa, codigo_sucursal)
                 While dr3.Read
