@@ -38,7 +38,7 @@ Partial Public Class Reposicion
             cmd.Parameters.AddWithValue("@PCOTIZACION2", If(Cotizacion2, ""))
 
             sql = "DECLARE @EXISTE INTEGER, @CONDICION INTEGER, @NUMEROCOMPROBANTE INTEGER, @NUMORDEN INTEGER, @CODIGO AS NUMERIC(18) " & _
-            "SET @CODIGO = (SELECT ISNULL(MAX(CODREPOSICION), 0) + 1 FROM ORDENREPOSICION) " & _
+            "SET @CODIGO = (SELECT ISNULL(MAX(CODREPOSICION), 0) + 1 FROM ORDENREPOSICION WITH (UPDLOCK, HOLDLOCK)) " & _
             "SET @CONDICION = 10 " & _
             "SET @NUMORDEN = ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D WHERE D.CODEMPRESA = " & CodEmpresa & _
             " AND D.CODSUCURSAL = " & SucursalDestino & " AND D.IP = @PIP AND D.CODCOMPROBANTE = " & TipoComprobante & "), 1) " & _
