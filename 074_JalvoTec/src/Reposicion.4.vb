@@ -135,7 +135,7 @@ Partial Public Class Reposicion
                         & StockDias & " ," _
                         & VentaTotal & ", " _
                         & promedio & ", " _
-                        & cantidad & "," _
+                        & Decimal.Parse(cantidad, System.Globalization.CultureInfo.InvariantCulture).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," _
                         & costo_promedio & ", " _
                         & costo & ", " _
                         & i & ", " _
@@ -201,7 +201,7 @@ Partial Public Class Reposicion
                         & StockDias & " ," _
                         & VentaTotal & ", " _
                         & promedio & ", " _
-                        & cantidad & "," _
+                        & Decimal.Parse(cantidad, System.Globalization.CultureInfo.InvariantCulture).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," _
                         & costo_promedio & ", " _
                         & costo & ", " _
                         & i & ", " _
