@@ -1149,7 +1149,7 @@ Public Class OrdenPreparacion
             "ORDER BY VD.LINEANUMERO " & vbCrLf
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -1238,7 +1238,7 @@ Public Class OrdenPreparacion
         Try
             cmd = New SqlCommand(sql, cnn)
             cmd.Parameters.AddWithValue("@NUMORDEN", If(numero_orden, ""))
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -1317,7 +1317,7 @@ Public Class OrdenPreparacion
         Try
             cmd = New SqlCommand(sql, cnn)
             cmd.Parameters.AddWithValue("@NUMORDEN", If(numero_orden, ""))
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -1464,7 +1464,7 @@ Public Class OrdenPreparacion
         sql = "SELECT   RTRIM (STR (VD.CANTIDADVENTA,15,2))  AS CANTIDADVENTA FROM VENTASDETALLE VD WHERE VD.CODPRODUCTO = " & codigo_de_producto & " AND VD.CODVENTA = " & codigo_venta & " "
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
         Catch ex As Exception
 
@@ -1516,7 +1516,7 @@ Public Class OrdenPreparacion
         "where OPR.CODVENTA = " & CodVenta & " and OPR.CODPRODUCTO = " & CodProducto & " and OPR.CODEMPRESA = " & codigo_empresa & "" & vbCrLf
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
 
 
