@@ -276,7 +276,7 @@ Partial Public Class IntegracionContable
 
             Try
                 If myTrans IsNot Nothing Then myTrans.Rollback("IntegracionContableVentas")
-            Catch ex2 As SqlException
+            Catch ex2 As Exception
                 If myTrans.Connection Is Nothing Then
                 Else
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
