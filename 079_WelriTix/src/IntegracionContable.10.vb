@@ -44,7 +44,7 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString())
             Try
                 myTrans.Rollback("EliminarIntegComprasProv")
-            Catch ex2 As SqlException
+            Catch ex2 As Exception
                 If Not myTrans.Connection Is Nothing Then
                     Return "Registros no fueron eliminados!"
                 End If
@@ -98,7 +98,7 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString())
             Try
                 myTrans.Rollback("EliminarIntegComprasStock")
-            Catch ex2 As SqlException
+            Catch ex2 As Exception
                 If Not myTrans.Connection Is Nothing Then
                     Return "Registros no fueron eliminados!"
                 End If
@@ -152,7 +152,7 @@ Partial Public Class IntegracionContable
         Catch ex As Exception
             Try
                 myTrans.Rollback("EliminarIntegVentasCli")
-            Catch ex2 As SqlException
+            Catch ex2 As Exception
                 If Not myTrans.Connection Is Nothing Then
                     Return "Registros no fueron eliminados!"
                 End If
@@ -206,7 +206,7 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString())
             Try
                 myTrans.Rollback("EliminarIntegVentasStock")
-            Catch ex2 As SqlException
+            Catch ex2 As Exception
                 If Not myTrans.Connection Is Nothing Then
                     Return "Registros no fueron eliminados!"
                 End If
@@ -319,7 +319,7 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString())
             Try
                 myTrans.Rollback("EliminarAsientoDebito")
-            Catch ex2 As SqlException
+            Catch ex2 As Exception
                 If Not myTrans.Connection Is Nothing Then
 
                     Return "Registros no fueron eliminados!"
@@ -435,7 +435,7 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString())
             Try
                 myTrans.Rollback("EliminarAsientoCredito")
-            Catch ex2 As SqlException
+            Catch ex2 As Exception
                 If Not myTrans.Connection Is Nothing Then
 
                     Return "Registros no fueron eliminados!"
