@@ -468,6 +468,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 Contador = dr("CONTADOR")
             Catch ex As Exception
+                Throw
             Finally
                 dr.Close()
             End Try
