@@ -52,7 +52,7 @@ Partial Public Class Ventas
                   "@NUMSUCURSAL AS CHAR(3), " & vbCrLf &
                   "@NROTIMBRADO AS CHAR(3) " & vbCrLf &
                   "SET @NUMSUCURSAL = @P_NUMSUCURSAL" & vbCrLf &
-                  "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS) " &
+                  "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)) " &
                   "SET @CONDICION = 10 " & vbCrLf &
                   "SET @NROTIMBRADO = @P_PUNTOEXPEDICION " & vbCrLf &
                   "SET @NUMORDEN =  (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " & vbCrLf &
