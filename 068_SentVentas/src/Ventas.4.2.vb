@@ -42,7 +42,7 @@ Partial Public Class Ventas
             ' raises the order until no sale has that number for the same comprobante, timbrado
             ' and serie. It then inserts the header, stores the order used back in DETPC, and
             ' returns the new code and number. The DETPC subquery must match at most one row. If
-            ' it matches none, @NUMORDEN stays NULL and so does the returned number.
+            ' it matches none, the order number starts at 1.
             sql = "DECLARE @EXISTE NUMERIC(18), " & vbCrLf &
                   "@CODVENTA NUMERIC(9), " &
                   "@CONDICION INTEGER, " & vbCrLf &
@@ -55,10 +55,10 @@ Partial Public Class Ventas
                   "SET @CODVENTA = (SELECT ISNULL(MAX(CODVENTA),0)+1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)) " &
                   "SET @CONDICION = 10 " & vbCrLf &
                   "SET @NROTIMBRADO = @P_PUNTOEXPEDICION " & vbCrLf &
-                  "SET @NUMORDEN =  (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " & vbCrLf &
+                  "SET @NUMORDEN =  ISNULL((SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " & vbCrLf &
                   "WHERE D.CODEMPRESA = " & codEmpresa & " AND CODCOMPROBANTE = " & codComprobante &
                   "  and " & vbCrLf &
-                  "  EXISTS (SELECT 1 FROM PC WHERE PC.IP = D.IP AND PC.CODSUCURSAL = D.CODSUCURSAL AND PC.CODSUCURSALCOB = @P_SUCURSALCOB) )  " & vbCrLf &
+                  "  EXISTS (SELECT 1 FROM PC WHERE PC.IP = D.IP AND PC.CODSUCURSAL = D.CODSUCURSAL AND PC.CODSUCURSALCOB = @P_SUCURSALCOB) ), 1)  " & vbCrLf &
                   "WHILE @CONDICION = 10 " & vbCrLf &
                   "	BEGIN " & vbCrLf &
                   "       SET @NUMEROCOMPROBANTE1 = @NUMSUCURSAL + @NROTIMBRADO + REPLICATE('0', 7 - LEN(@NUMORDEN)) + RTRIM(@NUMORDEN) " & vbCrLf &
