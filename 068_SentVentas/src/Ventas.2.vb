@@ -68,14 +68,13 @@ Partial Public Class Ventas
         End If
 
         Dim cmd As New SqlCommand
+        If codClienteprofesional = 0 Then
+            codClienteprofesional = "NULL"
+        End If
         ser = New BD.ABD
         cnn = New SqlClient.SqlConnection
         cnn = ser.Abrir
         costo_promedio = 0
-
-        If codClienteprofesional = 0 Then
-            codClienteprofesional = "NULL"
-        End If
 
         Dim fechahoraSistema As Date
         fechahoraSistema = Date.Parse(Now, formato)
