@@ -26,14 +26,14 @@ Partial Public Class Ventas
         Dim contCantidad As Decimal
         Dim importeCuota As String
 
+        If codClienteprofesional = 0 Then
+            codClienteprofesional = "NULL"
+        End If
         ser = New BD.ABD
         cnn = New SqlConnection
         cnn = ser.Abrir
 
         costo_promedio = 0
-        If codClienteprofesional = 0 Then
-            codClienteprofesional = "NULL"
-        End If
 
         b = Date.Parse(Now, formato)
         strFecha = b
