@@ -14,13 +14,13 @@ Partial Public Class Ventas
         Dim codNotaCreditoNuevo As Long
         Dim numComprobanteNuevo As String
         Dim importe As String
-        cnn = ser.Abrir
         costo_promedio = 0
         ' A zero professional client is turned into the text "NULL". ValorNumerico maps that to
         ' DBNull, so CODCLIENTEPROFESIONAL is stored as SQL NULL.
         If codClienteprofesional = 0 Then
             codClienteprofesional = "NULL"
         End If
+        cnn = ser.Abrir
         fecha = DateTime.Parse(Now, formato)
         strFecha = fecha
         Dim tr As SqlClient.SqlTransaction
