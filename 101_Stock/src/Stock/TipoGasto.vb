@@ -15,7 +15,8 @@ Partial Public Class TipoGasto
         busqueda = {"TIPOGASTO", "DESTIPOGASTO", "CODTIPOGASTO", "NUMTIPOGASTO", "Buscar Gasto Contable"}
         detalle.Columns.Add("Codigo", GetType(String))
         detalle.Columns.Add("Descripcion", GetType(String))
-        DataGridView1.DataSource = detalle
+        DataGridView1.Columns.Add("Codigo", "Codigo")
+        DataGridView1.Columns.Add("Descripcion", "Descripcion")
     End Sub
 
     Protected Overrides Function Codigos() As DataTable
@@ -31,14 +32,14 @@ Partial Public Class TipoGasto
         CheckBox1.Checked = Val(fila("PRIORIDAD").ToString) = 1
         For Each linea As DataRow In datosTipoGasto.DsRecorrerCodigoDet(EmpCodigo, codigo).Tables(0).Rows
             Dim det As DataTable = datosTipoGasto.DsRecorrerDescripcionDet(CLng(linea(0)), EmpCodigo).Tables(0)
-            If det.Rows.Count > 0 Then detalle.Rows.Add(det.Rows(0)("NUMTIPOGASTODET"), det.Rows(0)("DESTIPOGASTODET"))
+            If det.Rows.Count > 0 Then DataGridView1.Rows.Add(det.Rows(0)("NUMTIPOGASTODET"), det.Rows(0)("DESTIPOGASTODET"))
         Next
     End Sub
 
     Protected Overrides Sub Limpiar()
         MyBase.Limpiar()
         CheckBox1.Checked = False
-        detalle.Rows.Clear()
+        DataGridView1.Rows.Clear()
     End Sub
 
     Protected Overrides Function Insertar() As Boolean
@@ -54,8 +55,8 @@ Partial Public Class TipoGasto
     Private Function GrabarDetalle(ByVal cod As Long) As Boolean
         DataGridView1.EndEdit()
         Dim lineas As DataTable = detalle.Clone()
-        For Each linea As DataRow In detalle.Rows
-            If linea("Codigo").ToString.Trim <> "" Then lineas.Rows.Add(linea("Codigo").ToString.Trim.ToUpper, linea("Descripcion").ToString.Trim.ToUpper)
+        For Each linea As DataGridViewRow In DataGridView1.Rows
+            If Not linea.IsNewRow AndAlso Convert.ToString(linea.Cells(0).Value).Trim <> "" Then lineas.Rows.Add(Convert.ToString(linea.Cells(0).Value).Trim.ToUpper, Convert.ToString(linea.Cells(1).Value).Trim.ToUpper)
         Next
         Return datosTipoGasto.GrabarColumnas(CInt(cod), UsuCodigo, EmpCodigo, lineas)
     End Function
