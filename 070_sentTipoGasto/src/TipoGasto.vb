@@ -343,7 +343,8 @@ Public Class TipoGasto
                 ' first. Otherwise @Codigo and @Descripcion would be added twice.
                 cmmCmd.Parameters.Clear()
                 If ConDet = 0 Then 'Inserta una nueva columna
-                    Dim CodigoDet As Long = sentFuncion.Maximo("CODTIPOGASTODET", "TIPOGASTODET") + 1
+                    cmmCmd.CommandText = "SELECT ISNULL(MAX(CODTIPOGASTODET), 0) + 1 FROM TIPOGASTODET"
+                    Dim CodigoDet As Long = cmmCmd.ExecuteScalar()
                     sql = ""
                     sql = "INSERT INTO TIPOGASTODET(CODTIPOGASTODET, CODTIPOGASTO, NUMTIPOGASTODET, DESTIPOGASTODET, CODUSUARIO, " & _
                           "CODEMPRESA, FECGRA) VALUES       (" & CodigoDet & ", " & Codigo_De_TipoGasto & ", @Codigo" & _
