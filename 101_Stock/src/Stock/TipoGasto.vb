@@ -8,13 +8,10 @@ Namespace Stock
 Partial Public Class TipoGasto
 
     Private ReadOnly datosTipoGasto As New sentTipoGasto.TipoGasto
-    Private ReadOnly detalle As New DataTable("Detalle")
 
     Public Sub New()
         InitializeComponent()
         busqueda = {"TIPOGASTO", "DESTIPOGASTO", "CODTIPOGASTO", "NUMTIPOGASTO", "Buscar Gasto Contable"}
-        detalle.Columns.Add("Codigo", GetType(String))
-        detalle.Columns.Add("Descripcion", GetType(String))
         DataGridView1.Columns.Add("Codigo", "Codigo")
         DataGridView1.Columns.Add("Descripcion", "Descripcion")
     End Sub
@@ -54,7 +51,9 @@ Partial Public Class TipoGasto
     ''' <summary>The lines with a code; one left without it is not saved.</summary>
     Private Function GrabarDetalle(ByVal cod As Long) As Boolean
         DataGridView1.EndEdit()
-        Dim lineas As DataTable = detalle.Clone()
+        Dim lineas As New DataTable("Detalle")
+        lineas.Columns.Add("Codigo", GetType(String))
+        lineas.Columns.Add("Descripcion", GetType(String))
         For Each linea As DataGridViewRow In DataGridView1.Rows
             If Not linea.IsNewRow AndAlso Convert.ToString(linea.Cells(0).Value).Trim <> "" Then lineas.Rows.Add(Convert.ToString(linea.Cells(0).Value).Trim.ToUpper, Convert.ToString(linea.Cells(1).Value).Trim.ToUpper)
         Next
