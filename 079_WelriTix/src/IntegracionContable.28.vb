@@ -65,10 +65,10 @@ Partial Public Class IntegracionContable
               " AND D.CUENTAANTICIPOSUELDO IS NOT NULL " & _
               " AND CB.CODPLANCUENTA IS NOT NULL " & _
               " AND (SELECT COUNT(MA.CODLIQUIDACION) FROM MOVIASIENTOMOVI MA WHERE MA.CODLIQUIDACION = L.CODLIQUIDACION AND MA.CODEMPLEADOLIQ = L.CODEMPLEADO) = 0 " & _
-              " GROUP BY MONTH(FECHAHASTA) " & _
+              " GROUP BY YEAR(FECHAHASTA), MONTH(FECHAHASTA) " & _
             " ORDER BY FECHAHASTA " & _
-            " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) + 1 FROM MOVIASIENTO) " & _
-            " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) + 1 FROM MOVIASIENTO) " & _
+            " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) + 1 FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " & _
+            " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) + 1 FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " & _
             " SET @CODSISTEMAS = (SELECT MAX(CODSISTEMAS) FROM SISTEMAS WHERE NUMSISTEMAS = '11' AND CODEMPRESA = @EMPRESA) " & _
             " SET @CODMODULO = " & CodModulo & " " & _
             " SET @SUCURSAL = (SELECT CODSUCURSAL FROM SUCURSAL WHERE NUMSUCURSAL = '001' AND CODEMPRESA = @EMPRESA) " & _
@@ -93,7 +93,7 @@ Partial Public Class IntegracionContable
             " INNER JOIN EMPLEADO E ON L.CODEMPLEADO = E.CODEMPLEADO " & _
             " INNER JOIN DEPARTAMENTOEMPRESA D ON E.CODDEPARTAMENTO = D.CODDEPARTAMENTO " & _
             " INNER JOIN CUENTABANCARIA CB ON L.CODBANCO = CB.CODBANCO AND L.NUMCUENTA = CB.NUMCUENTA " & _
-            " WHERE MONTH(L.FECHAHASTA) =  @MES " & _
+            " WHERE MONTH(L.FECHAHASTA) =  @MES AND YEAR(L.FECHAHASTA) = YEAR(@FECHAHASTA) AND L.CODEMPRESA = @EMPRESA " & _
             " AND L.TIPO = 2 " & _
             " " & condicionesLiquidacion & " " & _
             " AND D.CUENTAANTICIPOSUELDO IS NOT NULL " & _
@@ -108,7 +108,7 @@ Partial Public Class IntegracionContable
             " INNER JOIN EMPLEADO E ON L.CODEMPLEADO = E.CODEMPLEADO " & _
             " INNER JOIN DEPARTAMENTOEMPRESA D ON E.CODDEPARTAMENTO = D.CODDEPARTAMENTO " & _
             " INNER JOIN CUENTABANCARIA CB ON L.CODBANCO = CB.CODBANCO AND L.NUMCUENTA = CB.NUMCUENTA " & _
-            " WHERE MONTH(L.FECHAHASTA) =  @MES " & _
+            " WHERE MONTH(L.FECHAHASTA) =  @MES AND YEAR(L.FECHAHASTA) = YEAR(@FECHAHASTA) AND L.CODEMPRESA = @EMPRESA " & _
             " AND L.TIPO = 2 " & _
             " " & condicionesLiquidacion & " " & _
             " AND D.CUENTAANTICIPOSUELDO IS NOT NULL " & _
@@ -145,7 +145,7 @@ Partial Public Class IntegracionContable
             " INNER JOIN EMPLEADO E ON L.CODEMPLEADO = E.CODEMPLEADO " & _
             " INNER JOIN DEPARTAMENTOEMPRESA D ON E.CODDEPARTAMENTO = D.CODDEPARTAMENTO " & _
             " INNER JOIN CUENTABANCARIA CB ON L.CODBANCO = CB.CODBANCO AND L.NUMCUENTA = CB.NUMCUENTA " & _
-            " WHERE MONTH(L.FECHAHASTA) = @MES " & _
+            " WHERE MONTH(L.FECHAHASTA) = @MES AND YEAR(L.FECHAHASTA) = YEAR(@FECHAHASTA) AND L.CODEMPRESA = @EMPRESA " & _
             " AND L.TIPO = 2 " & _
             " " & condicionesLiquidacion & " " & _
             " AND D.CUENTAANTICIPOSUELDO IS NOT NULL " & _
@@ -190,7 +190,7 @@ Partial Public Class IntegracionContable
                 contador = dr("CONTADOR")
 
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
             End Try
@@ -217,8 +217,8 @@ Partial Public Class IntegracionContable
             Try
                 myTrans.Rollback("LiquidacionAnticipo")
 
-            Catch ex1 As SqlException
-                If myTrans.Connection IsNot Nothing Then
+            Catch ex1 As Exception
+                If myTrans IsNot Nothing AndAlso myTrans.Connection IsNot Nothing Then
                     Return ("Ha ocurrido un error al iniciar la integración. Verifique los parametros!")
                 End If
             Finally
@@ -288,10 +288,10 @@ Partial Public Class IntegracionContable
               " AND D.CUENTAANTICIPOSUELDO IS NOT NULL " & _
               " AND D.CUENTASUELDOAPAGAR IS NOT NULL " & _
               " AND (SELECT COUNT(MA.CODLIQUIDACIONANT) FROM MOVIASIENTOMOVI MA WHERE MA.CODLIQUIDACIONANT = L.CODLIQUIDACION AND MA.CODEMPLEADOANT = L.CODEMPLEADO) = 0 " & _
-              " GROUP BY MONTH(FECHAHASTA) " & _
+              " GROUP BY YEAR(FECHAHASTA), MONTH(FECHAHASTA) " & _
             " ORDER BY FECHAHASTA " & _
-            " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) + 1 FROM MOVIASIENTO) " & _
-            " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) + 1 FROM MOVIASIENTO) " & _
+            " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) + 1 FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " & _
+            " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) + 1 FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " & _
             " SET @CODSISTEMAS = (SELECT MAX(CODSISTEMAS) FROM SISTEMAS WHERE NUMSISTEMAS = '11' AND CODEMPRESA = @EMPRESA) " & _
             " SET @CODMODULO = " & CodModulo & " " & _
             " SET @SUCURSAL = (SELECT CODSUCURSAL FROM SUCURSAL WHERE NUMSUCURSAL = '001' AND CODEMPRESA = @EMPRESA) " & _
@@ -315,7 +315,7 @@ Partial Public Class IntegracionContable
             " FROM LIQUIDACIONBANCO L " & _
             " INNER JOIN EMPLEADO E ON L.CODEMPLEADO = E.CODEMPLEADO " & _
             " INNER JOIN DEPARTAMENTOEMPRESA D ON E.CODDEPARTAMENTO = D.CODDEPARTAMENTO " & _
-            " WHERE MONTH(L.FECHAHASTA) =  @MES " & _
+            " WHERE MONTH(L.FECHAHASTA) =  @MES AND YEAR(L.FECHAHASTA) = YEAR(@FECHAHASTA) AND L.CODEMPRESA = @EMPRESA " & _
             " AND L.TIPO = 2 " & _
             " " & condicionesAcreditacion & " " & _
             " AND D.CUENTAANTICIPOSUELDO IS NOT NULL " & _
@@ -329,7 +329,7 @@ Partial Public Class IntegracionContable
             " FROM LIQUIDACIONBANCO L " & _
             " INNER JOIN EMPLEADO E ON L.CODEMPLEADO = E.CODEMPLEADO " & _
             " INNER JOIN DEPARTAMENTOEMPRESA D ON E.CODDEPARTAMENTO = D.CODDEPARTAMENTO " & _
-            " WHERE MONTH(L.FECHAHASTA) =  @MES " & _
+            " WHERE MONTH(L.FECHAHASTA) =  @MES AND YEAR(L.FECHAHASTA) = YEAR(@FECHAHASTA) AND L.CODEMPRESA = @EMPRESA " & _
             " AND L.TIPO = 2 " & _
             " " & condicionesAcreditacion & " " & _
             " AND D.CUENTAANTICIPOSUELDO IS NOT NULL " & _
@@ -365,7 +365,7 @@ Partial Public Class IntegracionContable
             " FROM LIQUIDACIONBANCO L " & _
             " INNER JOIN EMPLEADO E ON L.CODEMPLEADO = E.CODEMPLEADO " & _
             " INNER JOIN DEPARTAMENTOEMPRESA D ON E.CODDEPARTAMENTO = D.CODDEPARTAMENTO " & _
-            " WHERE MONTH(L.FECHAHASTA) = @MES " & _
+            " WHERE MONTH(L.FECHAHASTA) = @MES AND YEAR(L.FECHAHASTA) = YEAR(@FECHAHASTA) AND L.CODEMPRESA = @EMPRESA " & _
             " AND L.TIPO = 2 " & _
             " " & condicionesAcreditacion & " " & _
             " AND D.CUENTAANTICIPOSUELDO IS NOT NULL " & _
@@ -409,7 +409,7 @@ Partial Public Class IntegracionContable
                 contador = dr("CONTADOR")
 
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
             End Try
@@ -436,8 +436,8 @@ Partial Public Class IntegracionContable
             Try
                 myTrans.Rollback("AcreditacionAnticipo")
 
-            Catch ex1 As SqlException
-                If myTrans.Connection IsNot Nothing Then
+            Catch ex1 As Exception
+                If myTrans IsNot Nothing AndAlso myTrans.Connection IsNot Nothing Then
                     Return ("Ha ocurrido un error al iniciar la integración. Verifique los parametros!")
                 End If
             Finally
