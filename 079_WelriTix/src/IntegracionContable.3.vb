@@ -92,9 +92,9 @@ Partial Public Class IntegracionContable
                     cuentaIva = dr1!CUENTAIVA
                 End While
             Catch ex As Exception
-
+                Throw
             Finally
-                dr1.Close()
+                If Not (dr1 Is Nothing) Then dr1.Close()
             End Try
             If cuentaIva = "0" Then
                 cuentaIva = "NULL"
@@ -196,7 +196,7 @@ Partial Public Class IntegracionContable
                             codigo & ", " & "" & impuesto & ") " & vbCrLf
                         End While
                     Catch ex As Exception
-
+                        Throw
                     Finally
                         dr1.Close()
                     End Try
@@ -204,7 +204,7 @@ Partial Public Class IntegracionContable
                 fila = 0
                 fila = fila + 1
                 sql = sql & _
-                " if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[CONCOMPRASDETALLE]') and OBJECTPROPERTY(id, N'IsUserTable') = 1) " & _
+                " if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[CONVENTASDETALLE]') and OBJECTPROPERTY(id, N'IsUserTable') = 1) " & _
                 " INSERT INTO CONVENTASDETALLE " & _
                 " ( codconventas, conlinea, codplancuenta,importeexento,importenetogravado, tipomovimiento, comentario) " & _
                 " VALUES ( " & codigo & ", " & fila & ", " & dr!CUENTADEBE & "," _
@@ -212,7 +212,7 @@ Partial Public Class IntegracionContable
                 If dr!IMPORTEEXENTA <> 0 Then
                     fila = fila + 1
                     sql = sql & _
-                    " if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[CONCOMPRASDETALLE]') and OBJECTPROPERTY(id, N'IsUserTable') = 1) " & _
+                    " if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[CONVENTASDETALLE]') and OBJECTPROPERTY(id, N'IsUserTable') = 1) " & _
                     " INSERT INTO CONVENTASDETALLE " & _
                     " ( codConventas, conlinea, codplancuenta,importeexento,importenetogravado, tipomovimiento, comentario) " & _
                     " VALUES ( " & codigo & ", " & fila & ", " & cuentaVentaExenta & ", " & importeExenta & " , 0, 1 , '" & comentarioH & "' )" & vbCrLf
@@ -220,7 +220,7 @@ Partial Public Class IntegracionContable
                 If dr!IMPORTEGRAVADA <> 0 Then
                     fila = fila + 1
                     sql = sql & _
-                    " if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[CONCOMPRASDETALLE]') and OBJECTPROPERTY(id, N'IsUserTable') = 1) " & _
+                    " if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[CONVENTASDETALLE]') and OBJECTPROPERTY(id, N'IsUserTable') = 1) " & _
                     " INSERT INTO CONVENTASDETALLE " & _
                     " ( codConventas, conlinea, codplancuenta,importeexento,importenetogravado, tipomovimiento, comentario) " & _
                     " VALUES ( " & codigo & ", " & fila & ", " & cuentaVentaGravada & ", 0 , " & importeBaseImponible & " , 1 , '" & comentarioH & "' )" & vbCrLf
@@ -229,7 +229,7 @@ Partial Public Class IntegracionContable
                     comentarioH = ""
                     fila = fila + 1
                     sql = sql & _
-                    " if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[CONCOMPRASDETALLE]') and OBJECTPROPERTY(id, N'IsUserTable') = 1) " & _
+                    " if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[CONVENTASDETALLE]') and OBJECTPROPERTY(id, N'IsUserTable') = 1) " & _
                     " INSERT INTO CONVENTASDETALLE " & _
                     " ( codConventas, conlinea, codplancuenta,importeexento,importenetogravado, tipomovimiento, comentario) " & _
                     " VALUES ( " & codigo & ", " & fila & ", " & cuentaIva & ", 0 , " & iva & " , 1 , '" & comentarioH & "' )" & vbCrLf
@@ -247,9 +247,11 @@ Partial Public Class IntegracionContable
             Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
         Finally
             ser.Cerrar(cnn)
+            If Not (cnn1 Is Nothing) Then ser.Cerrar(cnn1)
         End Try
 
 
+        myTrans = Nothing
         Try
             ser = New BD.ABD
             cnn = New SqlConnection
@@ -264,7 +266,7 @@ Partial Public Class IntegracionContable
         Catch ex As Exception
             MsgBox(ex.ToString)
             Try
-                myTrans.Rollback("IntegracionContableClientes")
+                If Not (myTrans Is Nothing) Then myTrans.Rollback("IntegracionContableClientes")
             Catch ex1 As SqlException
                 If Not (myTrans.Connection Is Nothing) Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
