@@ -323,7 +323,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 contador = CLng(dr("CONTADOR"))
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
             End Try
@@ -343,8 +343,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("LiquidacionMensual")
-            Catch ex2 As SqlException
-                If Not myTrans.Connection Is Nothing Then
+            Catch ex2 As Exception
+                If Not myTrans Is Nothing AndAlso Not myTrans.Connection Is Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             End Try
