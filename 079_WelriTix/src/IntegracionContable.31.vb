@@ -343,8 +343,8 @@ Partial Public Class IntegracionContable
             Try
 
                 myTrans.Rollback("LiquidacionMensual")
-            Catch ex2 As SqlException
-                If Not myTrans.Connection Is Nothing Then
+            Catch ex2 As Exception
+                If Not myTrans Is Nothing AndAlso Not myTrans.Connection Is Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             Finally
