@@ -84,7 +84,7 @@ Partial Public Class IntegracionContable
             & " /*Debe*/" _
             & " /*Sueldo*/ " _
             & " SELECT 1 AS ORDEN, D.CUENTASUELDO AS CUENTA, " _
-            & " SUM(PC.IMPORTEMOV * PC.COTIZACION1)  -  (SELECT SUM(PCR.IMPORTEMOV * PCR.COTIZACION1) " _
+            & " SUM(PC.IMPORTEMOV * PC.COTIZACION1)  -  ISNULL((SELECT SUM(PCR.IMPORTEMOV * PCR.COTIZACION1) " _
             & " FROM PROCESOCIERRE PCR " _
             & " INNER JOIN EMPLEADO ER ON PCR.CODEMPLEADO = ER.CODEMPLEADO " _
             & " INNER JOIN DEPARTAMENTOEMPRESA DR ON ER.CODDEPARTAMENTO = DR.CODDEPARTAMENTO " _
@@ -102,7 +102,7 @@ Partial Public Class IntegracionContable
             & " AND DR.CUENTASUELDOAPAGAR IS NOT NULL " _
             & " AND DR.CUENTAIPSAPAGAR IS NOT NULL " _
             & " AND (SELECT COUNT(MA.CODCIERRE) FROM MOVIASIENTOMOVI MA WHERE MA.CODCIERRE = PCR.CODCIERRE AND MA.CODTIPOMOV = PCR.CODTIPOMOV AND MA.CODEMPLEADO = PCR.CODEMPLEADO) = 0 " _
-            & " AND DR.CUENTASUELDO = D.CUENTASUELDO) " _
+            & " AND DR.CUENTASUELDO = D.CUENTASUELDO),0) " _
             & " AS IMPORTE " _
             & " FROM PROCESOCIERRE PC " _
             & " INNER JOIN EMPLEADO E ON PC.CODEMPLEADO = E.CODEMPLEADO " _
@@ -150,7 +150,7 @@ Partial Public Class IntegracionContable
             & " INNER JOIN EMPLEADO E ON PC.CODEMPLEADO = E.CODEMPLEADO " _
             & " INNER JOIN DEPARTAMENTOEMPRESA D ON E.CODDEPARTAMENTO = D.CODDEPARTAMENTO " _
             & " WHERE (PC.CODTIPOMOV = (SELECT MOVI6 FROM SUELDOCONFIG WHERE CODEMPRESA = @EMPRESA) " _
-            & " OR PC.CODTIPOMOV = 24) " _
+            & " OR PC.CODTIPOMOV IN (SELECT CODTIPOMOV FROM TIPOMOVIMIENTOSUELDO WHERE NUMTIPOMOV = '24')) " _
             & " AND  MONTH(PC.FECHAHASTA) =  @MES " _
             & " " & condicionesProvision & " " _
             & " AND D.CUENTASUELDO IS NOT NULL " _
@@ -172,7 +172,7 @@ Partial Public Class IntegracionContable
             & " INNER JOIN EMPLEADO E ON PC.CODEMPLEADO = E.CODEMPLEADO " _
             & " INNER JOIN DEPARTAMENTOEMPRESA D ON E.CODDEPARTAMENTO = D.CODDEPARTAMENTO " _
             & " WHERE (PC.CODTIPOMOV = (SELECT MOVI5 FROM SUELDOCONFIG WHERE CODEMPRESA = @EMPRESA) " _
-            & " OR PC.CODTIPOMOV = 25) " _
+            & " OR PC.CODTIPOMOV IN (SELECT CODTIPOMOV FROM TIPOMOVIMIENTOSUELDO WHERE NUMTIPOMOV = '25')) " _
             & " AND  MONTH(PC.FECHAHASTA) =  @MES " _
             & " " & condicionesProvision & " " _
             & " AND D.CUENTASUELDO IS NOT NULL " _
@@ -316,7 +316,7 @@ Partial Public Class IntegracionContable
             & " END " _
             & " CLOSE CURSORDETALLE " _
             & " DEALLOCATE CURSORDETALLE " _
-            & " DECLARE CURSORMOVIASIENTOMOVI CURSOR " _
+            & " DECLARE CURSORMOVIASIENTOMOVI CURSOR STATIC " _
             & " FOR " _
             & " SELECT PC.CODCIERRE AS CODCIERRE, PC.CODTIPOMOV AS CODTIPOMOV, " _
             & " PC.CODEMPLEADO AS CODEMPLEADO " _
@@ -371,7 +371,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 comprobantesGenerados = CType(dr.Item("CONTADOR"), Long)
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
             End Try
