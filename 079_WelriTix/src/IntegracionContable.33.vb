@@ -208,6 +208,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 Contador = dr.Item("CONTADOR")
             Catch ex As Exception
+                Throw
             Finally
                 dr.Close()
             End Try
@@ -224,8 +225,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("IntegracionComprasProveedor")
-            Catch ex2 As SqlClient.SqlException
-                If (Not myTrans.Connection Is Nothing) Then
+            Catch ex2 As Exception
+                If (Not myTrans Is Nothing AndAlso Not myTrans.Connection Is Nothing) Then
                     Salida = "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                     Return Salida
                 End If
