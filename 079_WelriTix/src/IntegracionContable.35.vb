@@ -96,7 +96,7 @@ Partial Public Class IntegracionContable
             " BEGIN " + _
             " SET @CANDECIMALES = @CANDECIMALESIMPORTE " + _
             " END " + _
-            " SET @CENTROCOSTO =  (SELECT MIN(CODCENTRO) FROM CENTROCOSTO WHERE CODSUCURSAL = @CODSUCURSAL) " + _
+            " SET @CENTROCOSTO =  " & codCentroCosto & " " + _
             " /*ConVentas*/ " + _
             " INSERT INTO CONVENTAS(CODCONVENTAS, CODVENTA, NUMVENTA, CODUSUARIO, CODEMPRESA, " + _
             " CODCOMPROBANTE, CODSUCURSAL, CODMONEDA, CODCLIENTE, CUENTAH, CUENTAD, COMENTARIOD, COMENTARIOH, " + _
@@ -162,18 +162,20 @@ Partial Public Class IntegracionContable
             " GROUP BY VD.CODVENTA, CS.CUENTAVENTAPRIVADO " + _
             " UNION ALL " + _
             " /*Si la Venta es de Sector Público*/ " + _
-            " SELECT MAX(CS.CUENTAVENTAPRIVADO) AS CUENTAVENTA, " + _
+            " SELECT MAX(CS.CUENTAVENTAPUBLICO) AS CUENTAVENTA, " + _
             " ISNULL((SELECT SUM(((VED.PRECIOVENTABRUTO * VED.CANTIDADVENTA)-(VED.PRECIOVENTABRUTO * VED.CANTIDADVENTA * VED.[DESC] / 100))) " + _
             " FROM VENTASDETALLE VED " + _
-            " INNER JOIN PRODUCTOS PR ON VED.CODPRODUCTO = PR.CODPRODUCTO " + _
-            " WHERE PR.CUENTAVENTA = MAX(CS.CUENTAVENTAPRIVADO ) AND VED.CODVENTA =  @CODVENTA " + _
+            " INNER JOIN CUENTASUCURSAL CSP ON VED.CODPRODUCTO = CSP.CODPRODUCTO " + _
+            " AND CSP.CODSUCURSAL = @CODSUCURSAL " + _
+            " WHERE CSP.CUENTAVENTAPUBLICO = MAX(CS.CUENTAVENTAPUBLICO) AND VED.CODVENTA =  @CODVENTA " + _
             " AND VED.IVA = 0 ), 0)  AS IMPORTEEXENTA, " + _
             " ISNULL((SELECT SUM((((VED.PRECIOVENTABRUTO * VED.CANTIDADVENTA)-(VED.PRECIOVENTABRUTO * VED.CANTIDADVENTA * VED.[DESC] / 100)) " + _
             " / I.COHEFICIENTE)) " + _
             " FROM VENTASDETALLE VED " + _
-            " INNER JOIN PRODUCTOS PR ON VED.CODPRODUCTO = PR.CODPRODUCTO " + _
+            " INNER JOIN CUENTASUCURSAL CSP ON VED.CODPRODUCTO = CSP.CODPRODUCTO " + _
+            " AND CSP.CODSUCURSAL = @CODSUCURSAL " + _
             " INNER JOIN IVA I ON VED.IVA = I.PORCENTAJEIVA AND I.CODEMPRESA = @EMPRESA " + _
-            " WHERE PR.CUENTAVENTA = MAX(CS.CUENTAVENTAPRIVADO ) " + _
+            " WHERE CSP.CUENTAVENTAPUBLICO = MAX(CS.CUENTAVENTAPUBLICO) " + _
             " AND VED.CODVENTA =  @CODVENTA " + _
             " AND VED.IVA <> 0 ), 0)  AS IMPORTEGRAVADA " + _
             " FROM VENTASDETALLE VD " + _
@@ -182,21 +184,23 @@ Partial Public Class IntegracionContable
             " INNER JOIN CUENTASUCURSAL CS ON VD.CODPRODUCTO = CS.CODPRODUCTO " + _
             " AND CS.CODSUCURSAL = @CODSUCURSAL " + _
             " WHERE VD.CODVENTA =  @CODVENTA AND CL.TIPOCLIENTE = 1 AND ISNULL(CL.CLIENTEEXENTO,0) = 0 " + _
-            " GROUP BY VD.CODVENTA, CS.CUENTAVENTAPRIVADO " + _
+            " GROUP BY VD.CODVENTA, CS.CUENTAVENTAPUBLICO " + _
             " UNION ALL " + _
             " /*Si la Venta es de Cliente Exento*/ " + _
-            " SELECT MAX(CS.CUENTAVENTAPRIVADO) AS CUENTAVENTA, " + _
+            " SELECT MAX(CS.CUENTAVENTAEXENTA) AS CUENTAVENTA, " + _
             " ISNULL((SELECT SUM(((VED.PRECIOVENTABRUTO * VED.CANTIDADVENTA)-(VED.PRECIOVENTABRUTO * VED.CANTIDADVENTA * VED.[DESC] / 100))) " + _
             " FROM VENTASDETALLE VED " + _
-            " INNER JOIN PRODUCTOS PR ON VED.CODPRODUCTO = PR.CODPRODUCTO " + _
-            " WHERE PR.CUENTAVENTA = MAX(CS.CUENTAVENTAPRIVADO ) AND VED.CODVENTA =  @CODVENTA " + _
+            " INNER JOIN CUENTASUCURSAL CSP ON VED.CODPRODUCTO = CSP.CODPRODUCTO " + _
+            " AND CSP.CODSUCURSAL = @CODSUCURSAL " + _
+            " WHERE CSP.CUENTAVENTAEXENTA = MAX(CS.CUENTAVENTAEXENTA) AND VED.CODVENTA =  @CODVENTA " + _
             " AND VED.IVA = 0 ), 0)  AS IMPORTEEXENTA, " + _
             " ISNULL((SELECT SUM((((VED.PRECIOVENTABRUTO * VED.CANTIDADVENTA)-(VED.PRECIOVENTABRUTO * VED.CANTIDADVENTA * VED.[DESC] / 100)) " + _
             " / I.COHEFICIENTE)) " + _
             " FROM VENTASDETALLE VED " + _
-            " INNER JOIN PRODUCTOS PR ON VED.CODPRODUCTO = PR.CODPRODUCTO " + _
+            " INNER JOIN CUENTASUCURSAL CSP ON VED.CODPRODUCTO = CSP.CODPRODUCTO " + _
+            " AND CSP.CODSUCURSAL = @CODSUCURSAL " + _
             " INNER JOIN IVA I ON VED.IVA = I.PORCENTAJEIVA AND I.CODEMPRESA = @EMPRESA " + _
-            " WHERE PR.CUENTAVENTA = MAX(CS.CUENTAVENTAPRIVADO ) " + _
+            " WHERE CSP.CUENTAVENTAEXENTA = MAX(CS.CUENTAVENTAEXENTA) " + _
             " AND VED.CODVENTA =  @CODVENTA " + _
             " AND VED.IVA <> 0 ), 0)  AS IMPORTEGRAVADA " + _
             " FROM VENTASDETALLE VD " + _
@@ -205,7 +209,7 @@ Partial Public Class IntegracionContable
             " INNER JOIN CUENTASUCURSAL CS ON VD.CODPRODUCTO = CS.CODPRODUCTO " + _
             " AND CS.CODSUCURSAL = @CODSUCURSAL " + _
             " WHERE VD.CODVENTA =  @CODVENTA AND ISNULL(CL.CLIENTEEXENTO,0) = 1 " + _
-            " GROUP BY VD.CODVENTA, CS.CUENTAVENTAPRIVADO " + _
+            " GROUP BY VD.CODVENTA, CS.CUENTAVENTAEXENTA " + _
             " OPEN CURSORDETALLE " + _
             " FETCH NEXT FROM CURSORDETALLE INTO @CUENTAVENTADETALLE, @IMPORTEEXENTADETALLE, @IMPORTEGRAVADADETALLE " + _
             " WHILE @@FETCH_STATUS = 0 " + _
@@ -288,8 +292,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("IntegracionContableVentas")
-            Catch sqlex As SqlException
-                If myTrans.Connection IsNot Nothing Then
+            Catch sqlex As Exception
+                If myTrans IsNot Nothing AndAlso myTrans.Connection IsNot Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             Finally
