@@ -407,6 +407,7 @@ Partial Public Class IntegracionContable
                   " SET @EMPRESA = " & codEmpresa & " " & _
                   " SET @USUARIO =  " & codUsuario & " " & _
                   " SET @CENTROCOSTO = " & CodCentroCosto & " " & _
+                  " SET @MONEDAPRINCIPAL = " & codMonedaPrincipal & " " & _
                   " SET @COTIZACION1P =  " & cotizacion1 & " " & _
                   " SET @COTIZACION2P =  " & cotizacion2 & " " & _
                   " /*DEVOLUCIONES*/ " & _
@@ -525,6 +526,7 @@ Partial Public Class IntegracionContable
                   " SET @COMENTARIOD = 'Devolucines del ' + CONVERT(VARCHAR(10),@FECHADEVOLUCION,103) " & _
                   " SET @CODDETASIENTO = @CODDETASIENTO + 1 " & _
                   " SET @SUMADEBE = @SUMADEBE + @IMPORTEDEBE " & _
+                  " SET @ULTDEBE = @CODDETASIENTO " & _
                   " /*MOVIASIENTODET*/ " & _
                   " INSERT INTO MOVIASIENTODET(CODDETASIENTO, CODASIENTO, CODPLANCUENTA, COMENTARIO, IMPORTEDEBE, IMPORTEHABER) " & _
                   " VALUES ( @CODDETASIENTO, @CODASIENTO, @CUENTADEBEVENTA, @COMENTARIOD, @IMPORTEDEBE, 0) " & _
@@ -901,7 +903,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 cont = dr.Item("CONTADOR")
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
             End Try
