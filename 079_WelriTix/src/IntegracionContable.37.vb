@@ -106,6 +106,7 @@ Partial Public Class IntegracionContable
          " SELECT @CONTADOR AS CONTADOR "
 
         Try
+            myTrans = Nothing
             ser = New BD.ABD
             cnn = New SqlConnection
             cnn = ser.Abrir
@@ -121,6 +122,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 Contador = dr("CONTADOR")
             Catch ex As Exception
+                Throw
             Finally : dr.Close()
             End Try
             If Contador = 0 Then
@@ -136,7 +138,7 @@ Partial Public Class IntegracionContable
         Catch ex As Exception
             MsgBox(ex.ToString)
             Try
-                myTrans.Rollback("IntegVentasClientes")
+                If Not myTrans Is Nothing Then myTrans.Rollback("IntegVentasClientes")
             Catch ex2 As SqlException
                 If Not myTrans.Connection Is Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
