@@ -60,6 +60,7 @@ Partial Public Class IntegracionContable
             dt.Rows.Clear()
             da.Fill(dt)
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(cnn)
         End Try
@@ -104,6 +105,7 @@ Partial Public Class IntegracionContable
             da = New SqlDataAdapter(sql, cnn)
             da.Fill(dt)
         Catch ex As Exception
+            Throw
         Finally
             ser.Cerrar(cnn)
         End Try
