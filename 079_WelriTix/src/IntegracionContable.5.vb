@@ -155,8 +155,8 @@ Partial Public Class IntegracionContable
         Catch ex As Exception
             Try
                 myTrans.Rollback("TraspasoContabilidad")
-            Catch ex1 As SqlException
-                If Not myTrans.Connection Is Nothing Then
+            Catch ex1 As Exception
+                If Not myTrans Is Nothing AndAlso Not myTrans.Connection Is Nothing Then
                     Return "Los asientos no fueron generados"
                 End If
             End Try
