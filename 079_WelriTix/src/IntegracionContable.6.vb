@@ -374,6 +374,7 @@ Partial Public Class IntegracionContable
                     ok = False
                 End If
             Catch ex As Exception
+                Throw
             Finally
                 dr1.Close()
             End Try
@@ -390,6 +391,7 @@ Partial Public Class IntegracionContable
         End Try
         '###################################################################
         Try
+            myTrans = Nothing
             ser = New BD.ABD
             cnn = New SqlConnection
             cnn = ser.Abrir
@@ -402,7 +404,7 @@ Partial Public Class IntegracionContable
         Catch ex As Exception
             MsgBox(ex.ToString)
             Try
-                myTrans.Rollback("IntegracionContableDebitos")
+                If Not myTrans Is Nothing Then myTrans.Rollback("IntegracionContableDebitos")
             Catch ex1 As SqlException
                 If Not myTrans.Connection Is Nothing Then
                     msjErr = "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
