@@ -155,6 +155,7 @@ Partial Public Class IntegracionContable
 
                     End While
                 Catch ex As Exception
+                    Throw
                 Finally
                     dr1.Close()
                 End Try
@@ -193,6 +194,7 @@ Partial Public Class IntegracionContable
                     End While
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 Finally
                     dr1.Close()
                 End Try
@@ -217,6 +219,7 @@ Partial Public Class IntegracionContable
             Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
         Finally
             ser.Cerrar(cnn)
+            If cnn1 IsNot Nothing Then ser.Cerrar(cnn1)
         End Try
 
         Try
@@ -241,6 +244,7 @@ Partial Public Class IntegracionContable
 
                 End If
 
+            Catch exOtro As Exception
             End Try
 
             Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
