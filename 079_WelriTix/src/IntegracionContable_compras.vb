@@ -74,7 +74,7 @@ Partial Public Class IntegracionContable
                         " AND D.CODSUCURSAL = S.CODSUCURSAL " & _
                         " AND D.CODEMPRESA = @EMPRESA " & _
                         " AND P.CODPLANCUENTA IS NOT NULL " & _
-                        " AND (SELECT COUNT(DD.CODPRODUCTO) FROM DEVOLUCIONDETALLE DD WHERE DD.CODDEVOLUCION = " & _
+                        " AND (SELECT COUNT(DD.CODPRODUCTO) FROM DEVOLUCIONCOMPRADETALLE DD WHERE DD.CODDEVOLUCION = " & _
                         "D.CODDEVOLUCION " & _
                         " AND DD.CODPRODUCTO NOT IN(SELECT CS.CODPRODUCTO FROM CUENTASUCURSAL CS WHERE CS.CUENTAMERCADERIA " & _
                         "IS NOT NULL AND CS.CODSUCURSAL = D.CODSUCURSAL)) = 0 " & _
@@ -253,7 +253,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 contador = dr.Item("CONTADOR")
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Throw
             Finally
                 dr.Close()
             End Try
@@ -273,8 +273,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("IntegraDevolCompra")
-            Catch ex2 As SqlException
-                If myTrans.Connection IsNot Nothing Then
+            Catch ex2 As Exception
+                If myTrans IsNot Nothing AndAlso myTrans.Connection IsNot Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             Finally
