@@ -72,8 +72,8 @@ Public Class DevolucionDE
     End Function
 
     ''' <summary>
-    ''' Errors are shown and swallowed here. The caller always gets a NotaCredito back, partly
-    ''' filled if loading failed, and never Nothing.
+    ''' Errors are thrown again for the caller to show, so the caller never gets a partly filled
+    ''' NotaCredito back.
     ''' </summary>
     Private Function cargarNotaCredito(_codDevolucion As Long) As EsquemasFacturacionElectronica.NotaCredito
         Dim NotaCredito As EsquemasFacturacionElectronica.NotaCredito
@@ -82,7 +82,7 @@ Public Class DevolucionDE
         Try
             ' Stored in the Integer field that the synchronous path later sends to
             ' ProcesarSincrono. A code above Int32.MaxValue throws OverflowException here, which
-            ' the catch reports.
+            ' the caller reports.
             codDevolucion = _codDevolucion
             Dim dsDoc = fuenteDatos.DsDocumentoElectronicoDevolucion(_codDevolucion)
 
@@ -90,11 +90,10 @@ Public Class DevolucionDE
             ' then not loaded.
             CargarCabeceraNotaCredito(NotaCredito, dsDoc.Tables("CABECERA").Rows(0))
             ' The detail must load after the header because it reads
-            ' datosReceptor.tipoOperacionCodigo. If the header failed before datosReceptor was
-            ' set, this line throws and the catch below reports it.
+            ' datosReceptor.tipoOperacionCodigo.
             CargarDetalleNotaCredito(NotaCredito, dsDoc.Tables("DETALLE"))
         Catch ex As Exception
-            FnFE.MSSQL_DataSourceImp.MsgBoxAsync(ex.Message)
+            Throw
         End Try
         Return NotaCredito
     End Function
@@ -104,8 +103,8 @@ Public Class DevolucionDE
     End Sub
 
     ''' <summary>
-    ''' Has its own catch, so a failure partway leaves the later header sections unset while the
-    ''' detail still loads.
+    ''' Has its own catch, which throws the error again, so a failure partway stops the load
+    ''' before the detail.
     ''' </summary>
     Private Sub CargarCabeceraNotaCredito(ByRef NotaCredito As EsquemasFacturacionElectronica.NotaCredito, Cabecera As DataRow)
         Try
@@ -239,7 +238,7 @@ Public Class DevolucionDE
             End If
             NotaCredito.documentosAsociados = DocAsociados
         Catch ex As Exception
-            FnFE.MSSQL_DataSourceImp.MsgBoxAsync(ex.Message)
+            Throw
         End Try
     End Sub
 
@@ -300,7 +299,14 @@ Public Class DevolucionDE
         Me.impresora = impresora
         dtcodDevolucion = Nothing
 
-        Dim NotaCredito = cargarNotaCredito(_codDevolucion)
+        Dim NotaCredito As EsquemasFacturacionElectronica.NotaCredito
+        Try
+            NotaCredito = cargarNotaCredito(_codDevolucion)
+        Catch ex As Exception
+            FnFE.MSSQL_DataSourceImp.MsgBoxAsync(ex.Message)
+            RaiseEvent ProcesoConcluido()
+            Return False
+        End Try
 
 
         Dim jsSettings As New Newtonsoft.Json.JsonSerializerSettings()
@@ -317,8 +323,9 @@ Public Class DevolucionDE
         headers.Add(New Ws.Header("X-INSIFEN-EMISOR-ID", CStr(NotaCredito.datosTimbrado.establecimientoCodigo.Value).PadLeft(3, "0")))
 
         If EnviarMail Then
-            ' Each call with EnviarMail adds another subscription on the same _procesarDE, so
-            ' repeated calls on one instance run DocumentoAprobado once per subscription.
+            ' Any earlier subscription on the same _procesarDE is removed first, so repeated
+            ' calls on one instance run DocumentoAprobado only once.
+            RemoveHandler _procesarDE.DocumentoElectronicoAprobado, AddressOf DocumentoAprobado
             AddHandler _procesarDE.DocumentoElectronicoAprobado, AddressOf DocumentoAprobado
         End If
 
@@ -354,9 +361,9 @@ Public Class DevolucionDE
         Dim NotaCredito As EsquemasFacturacionElectronica.NotaCredito
         Try
 
-            ' cargarNotaCredito reports its own errors, so a row that fails to load is still added
-            ' to the batch. This catch mainly sees failures of the row lookup itself, such as a
-            ' missing codDevolucion column.
+            ' cargarNotaCredito throws its errors, so a row that fails to load stops the batch and
+            ' is reported here once. This catch also sees failures of the row lookup itself, such
+            ' as a missing codDevolucion column.
             For I = 0 To dtNotaCreditos.Rows.Count - 1
                 NotaCredito = cargarNotaCredito(dtNotaCreditos.Rows(I)("codDevolucion"))
                 NotasCreditos.Add(New NotaCredito.Root(NotaCredito))
@@ -381,6 +388,7 @@ Public Class DevolucionDE
         headers.Add(New Ws.Header("X-INSIFEN-EMISOR-ID", Establecimiento.PadLeft(3, "0")))
 
         If EnviarMail Then
+            RemoveHandler _procesarDE.DocumentoElectronicoAprobado, AddressOf DocumentoAprobado
             AddHandler _procesarDE.DocumentoElectronicoAprobado, AddressOf DocumentoAprobado
         End If
 
