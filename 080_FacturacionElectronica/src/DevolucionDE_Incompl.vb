@@ -26,8 +26,7 @@ Public Class DevolucionDE_Incompl
         Return notaCredito
     End Function
     Private Sub CargarCabeceraNotaCredito(ByRef NotaCredito As NotaCredito.NotaCredito, ByVal Cabecera As DataRow)
-        ' Any error in the header shows a message and leaves the later sections unset. The detail
-        ' rows are still loaded and the note is still returned.
+        ' Any error in the header shows a message and is raised again, so no note is returned.
         Try
             '1. DATOS TIMBRADO
             '1.1 TYPES
@@ -87,9 +86,9 @@ WHERE CODCLIENTE IN (
 )"
             Dim EmailCliente As String = fn.executeScalar(sentSQL2)
             ' The copy address always comes first and the client address is appended after a
-            ' comma. Example: copy "c@x" and client " d@y " give "c@x,d@y". A client address that
+            ' comma when there is a copy address. Example: copy "c@x" and client " d@y " give "c@x,d@y". A client address that
             ' is Nothing or blank leaves only the copy address.
-            datosReceptor.envioEmailDireccion = CorreoCopia & If(EmailCliente = Nothing, "", If(EmailCliente.Trim = "", "", "," & EmailCliente.Trim))
+            datosReceptor.envioEmailDireccion = CorreoCopia & If(EmailCliente = Nothing, "", If(EmailCliente.Trim = "", "", If(CorreoCopia = "", "", ",") & EmailCliente.Trim))
             fn.putInfo(datosReceptor.naturalezaReceptorCodigo, Cabecera, "naturalezaReceptorCodigo")
             fn.putInfo(datosReceptor.nombreFantasiaReceptor, Cabecera, "nombreFantasiaReceptor")
             fn.putInfo(datosReceptor.numeroDocumentoReceptor, Cabecera, "numeroDocumentoReceptor")
@@ -192,6 +191,7 @@ WHERE CODCLIENTE IN (
             NotaCredito.documentosAsociados = documentosAsociados
         Catch ex As Exception
             MsgBox(ex.Message)
+            Throw
         End Try
     End Sub
     Private Sub CargarDetalleNotaCredito(ByRef NotaCredito As NotaCredito.NotaCredito, ByVal Detalle As DataTable)
@@ -238,6 +238,7 @@ WHERE CODCLIENTE IN (
     'ProcesarFacturaElectronicaAsincrono
     Public Async Function ProcesarFacturaElectronicaAsincrono(ByVal dtFacturas As DataTable, Establecimiento As String, CodComprobante As Integer) As Task(Of Boolean)
         Me.CodComprobante = CodComprobante
+        WebService.EmpCodigo = EmpCodigo
         '1. CARGAMOS UN LISTADO CON LOS DEL OBJETO ROOT
         Dim ListaNotaCredito As New List(Of NotaCredito.Root)
         ' All notes are loaded before anything is sent, so the whole table goes out as one lot.
@@ -256,20 +257,21 @@ WHERE CODCLIENTE IN (
                 sentDevolucion.ActualizaEstadoSet(filaFactura("CODDEVOLUCION"), "GUARDADO")
             Next
         End If
-        ' Always True. Callers cannot tell from this value whether the lot was accepted.
-        Return True
+        ' True when the lot was sent or stored without the SET; False when it was rejected or failed.
+        Return resp >= 0
     End Function
     'ProcesarSincrono
     Private Async Function ProcesarSincrono(ByVal NotaCredito As NotaCredito.NotaCredito) As Task(Of Boolean)
         Dim jsonSerializer As Newtonsoft.Json.JsonSerializerSettings = New Newtonsoft.Json.JsonSerializerSettings()
         jsonSerializer.NullValueHandling = Newtonsoft.Json.NullValueHandling.Ignore
         Dim json As String = Newtonsoft.Json.JsonConvert.SerializeObject(New NotaCredito.Root(NotaCredito), Newtonsoft.Json.Formatting.Indented, jsonSerializer)
-        Dim URL As String = "/api/150/factura"
+        Dim URL As String = "/api/150/nota-credito"
         Dim headers As New List(Of Ws.Header)
         ' The emitter header is the establishment code padded to three digits, so 1 becomes "001".
         ' A null code throws here, before the request and outside the handler.
         headers.Add(New Ws.Header("X-INSIFEN-EMISOR-ID", NotaCredito.datosTimbrado.establecimientoCodigo.Value.ToString.PadLeft(3, "0")))
         Dim response As RestSharp.RestResponse = Await WebService._post(URL, json, headers.ToArray)
+        Dim resultado As Boolean = False
         Try
             If Not response Is Nothing Then
                 'Acá obtenemos las respuestas más graves que pueden existir
@@ -288,6 +290,7 @@ WHERE CODCLIENTE IN (
                     ' The printable copy is fetched by CDC before saving. The row saved is the one
                     ' whose code cargarNotaCredito stored last.
                     sentDevolucion.guardarDatosFacElectronica(codDevolucion, respuestaOk.cdc, respuestaOk.operationId, respuestaOk.deGenerado, estadoSet, respuestaOk.estado, WebService._getKUDE(respuestaOk.cdc))
+                    resultado = True
                 ElseIf response.StatusCode.GetHashCode = 400 Then
                     'ESTO PUEDE EXISTIR CUANDO EL PROVEEDOR NO ESTA ACTIVO, EL TOKEN EN EL CONFIG ESTA VECTO, PUNTO DE EXPEDICION EL CONFIG ES INCORRECTO
                     '400 (Bad Request)
@@ -308,13 +311,14 @@ WHERE CODCLIENTE IN (
                 MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Facturacion Electronica")
         End Try
 
-        ' Always True, even after a rejected or failed send.
-        Return True
+        ' True only when the document was created and saved.
+        Return resultado
     End Function
     'ProcesarAsincrono
     Private Async Function ProcesarAsincrono(ByVal ListaNotaCredito As List(Of NotaCredito.Root), Establecimiento As String) As Task(Of Integer)
-        '  0 : EL LOTE FUE ENVIADO O NO SE PUDO ENVIAR
+        '  0 : EL LOTE FUE ENVIADO
         '  1 : EL LOTE QUEDO GUARDADO SIN CONEXION CON LA SET
+        ' -1 : EL LOTE NO SE PUDO ENVIAR
         Dim jsonSerializer As Newtonsoft.Json.JsonSerializerSettings = New Newtonsoft.Json.JsonSerializerSettings()
         jsonSerializer.NullValueHandling = Newtonsoft.Json.NullValueHandling.Ignore
         Dim json As String = Newtonsoft.Json.JsonConvert.SerializeObject(ListaNotaCredito.ToArray, Newtonsoft.Json.Formatting.Indented, jsonSerializer)
@@ -351,6 +355,7 @@ WHERE CODCLIENTE IN (
                         ' AguardarRespuestaLote is a Sub and is not awaited, so this function
                         ' returns 0 while polling goes on.
                         AguardarRespuestaLote(respuestaOk)
+                        Return 0
                     End If
                 ElseIf response.StatusCode.GetHashCode = 400 Then
                     'ESTO PUEDE EXISTIR CUANDO EL PROVEEDOR NO ESTA ACTIVO, EL TOKEN EN EL CONFIG ESTA VECTO, PUNTO DE EXPEDICION EL CONFIG ES INCORRECTO
@@ -372,8 +377,8 @@ WHERE CODCLIENTE IN (
                            ex.Message,
                            MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Facturacion Electronica")
         End Try
-        ' 0 covers every path except the stored-without-SET case: sent, rejected and failed alike.
-        Return 0
+        ' -1 covers every path where the lot was rejected or could not be sent.
+        Return -1
     End Function
     'AguardarRespuestaLote
     Private Async Sub AguardarRespuestaLote(ByVal resultados As EsquemasFacturacionElectronica.DocmentoElectronicoAsincronoResponse.OK201)
@@ -398,8 +403,8 @@ WHERE CODCLIENTE IN (
 
         'EL PROCEDIMIENTO GET SE BUCLEA POR EL TIEMPO QUE SE LE INDIQUE EN CONFIG
         While numCiclos <= maxNumCiclos
-            'El Thread Sleep es para suspender el proceso por los milisegundos indicados en CantidadMilisegundosEntrePeticiones
-            System.Threading.Thread.Sleep(CantidadMilisegundosEntrePeticiones)
+            'El Task.Delay es para suspender el proceso por los milisegundos indicados en CantidadMilisegundosEntrePeticiones
+            Await Task.Delay(CInt(CantidadMilisegundosEntrePeticiones))
             Dim respuestaConsulta As EsquemasFacturacionElectronica.ConsultaDocumentoElectronico.OK201 = Await WebService.ConsultaPorLote(protocoloAutorizacion)
             ' A null reply ends polling at once, without saving any status.
             If respuestaConsulta Is Nothing Then
@@ -433,6 +438,7 @@ WHERE CODCLIENTE IN (
 
     'ProcesarFacturaElectronicaSincrono
     Public Async Function ProcesarFacturaElectronicaSincrono(_codDevolucion As Int64) As Task(Of Boolean)
+        WebService.EmpCodigo = EmpCodigo
         '1. BUSCAMOS LA FACTURA EN EL SISTEMA
         Dim NotaCredito As NotaCredito.NotaCredito = cargarNotaCredito(_codDevolucion)
 
