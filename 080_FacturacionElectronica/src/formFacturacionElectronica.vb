@@ -124,9 +124,10 @@ Public Class formFacturacionElectronica
             MSSQL_DataSourceImp.MsgBoxAsync("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
         Else
 
-            AbreForm(clientes)
-            ' After the screen, the navigation and edit buttons of the form are given the user's
-            ' module permissions. False means the user has no permission for this module.
+            ' Once the screen is shown (its Load enables every button), the navigation and edit
+            ' buttons of the form are given the user's module permissions. False means the user
+            ' has no permission for this module.
+            AddHandler clientes.Shown, Sub()
             With New Configuracion
                 Dim res_permisos As Boolean = .dSource.Otorgarpermisos_sin_reporte(
               .ModuloCodigo, .NumSistemas, CLng(.UsuCodigo),
@@ -140,6 +141,9 @@ Public Class formFacturacionElectronica
                     MSSQL_DataSourceImp.MsgBoxAsync("Usuario no tiene Permiso", vbInformation, "Error")
                 End If
             End With
+            End Sub
+
+            AbreForm(clientes)
         End If
 
     End Sub
@@ -594,10 +598,8 @@ Public Class formFacturacionElectronica
                                 noActualizados += 1
                             End If
                         Else
-                            ' MsgBox is modal, so the pass stops here until someone dismisses it.
-                            ' The number shown is the count of failed updates so far, not the
-                            ' number of skipped rows.
-                            MsgBox("No se actualizaron: " & noActualizados & "Comprobantes")
+                            ' The skipped row is reported without stopping the pass.
+                            Configuracion.Mensaje("No se actualizó el comprobante: " & cdc, Nothing)
                         End If
                     End If
                 End If
