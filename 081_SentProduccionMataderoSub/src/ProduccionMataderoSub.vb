@@ -24,6 +24,8 @@ Public Class ProduccionMataderoSub
     Dim dr As SqlDataReader
     Dim da As SqlDataAdapter
     Dim i As Integer
+    Dim errorDetalle As Boolean
+    Dim errorOrigenCosto As Boolean
 
     'DETALLES DE LA PRODUCCION
     Dim codProduccion As Long
@@ -56,8 +58,8 @@ Public Class ProduccionMataderoSub
             ' table both start at 1.
             sql = " DECLARE @CODIGO AS NUMERIC(18), " & vbCrLf & _
                   "               @NUMERO AS NUMERIC(18) " & vbCrLf & _
-                  "       SET @CODIGO = (SELECT ISNULL(MAX(CODPRODUCCIONSUB), 0) + 1 FROM PRODUCCIONMATADEROSUB) " & vbCrLf & _
-                  "       SET @NUMERO = (SELECT ISNULL(MAX(NUMPRODUCCIONSUB), 0) + 1 FROM PRODUCCIONMATADEROSUB) " & vbCrLf & _
+                  "       SET @CODIGO = (SELECT ISNULL(MAX(CODPRODUCCIONSUB), 0) + 1 FROM PRODUCCIONMATADEROSUB WITH (UPDLOCK, HOLDLOCK)) " & vbCrLf & _
+                  "       SET @NUMERO = (SELECT ISNULL(MAX(NUMPRODUCCIONSUB), 0) + 1 FROM PRODUCCIONMATADEROSUB WITH (UPDLOCK, HOLDLOCK)) " & vbCrLf & _
                   " INSERT INTO PRODUCCIONMATADEROSUB(CODPRODUCCIONSUB, CODUSUARIO, CODEMPRESA, " & vbCrLf & _
                   " CODSUCURSAL, CODMONEDA, NUMPRODUCCIONSUB, FECHAPRODSUB, COTIZACION1, COTIZACION2, FECGRA) " & vbCrLf & _
                   " VALUES(@CODIGO, " & codUsuario & ", " & codEmpresa & ", " & codSucursal & ", " & vbCrLf & _
@@ -260,11 +262,17 @@ Public Class ProduccionMataderoSub
         ' The stored branch is read before deleting, so output stock is reversed in the branch
         ' where it was recorded even if codSucursal has changed.
         Dim sucursal As Long = funcion.Validar_Tabla("CODSUCURSAL", "PRODUCCIONMATADEROSUB", "CODPRODUCCIONSUB", codProduccion, codEmpresa)
+        ' The edited rows are copied before the stored rows are loaded into the shared table.
+        dtOrigenCosto = dtOrigenCosto.Copy()
+        Dim dtOrigenGuardado As DataTable = DsRecorrerOrigenCosto(codProduccion)
+        If errorOrigenCosto Then
+            Return False
+        End If
         ' Eliminar runs and commits in its own transaction before the new one opens, and its
         ' result is not checked. If the re-insert below then fails, only its own work rolls back
-        ' and the production stays deleted. The source-stock reversal uses the dtOrigenCosto
-        ' passed in here (the edited rows), not the rows stored for this production.
-        Eliminar(codProduccion, numProduccion, "", codUsuario, codEmpresa, sucursal, dtOrigenCosto)
+        ' and the production stays deleted. The source-stock reversal uses the rows stored for
+        ' this production, not the edited rows passed in here.
+        Eliminar(codProduccion, numProduccion, "", codUsuario, codEmpresa, sucursal, dtOrigenGuardado)
 
         ser.Abrir(sqlc)
         myTrans = sqlc.BeginTransaction(IsolationLevel.ReadCommitted, "ModificarProduccionMataderoSub")
@@ -455,6 +463,9 @@ Public Class ProduccionMataderoSub
         ' opens it again.
         dtDetalle.Rows.Clear()
         dtDetalle = DsRecorrerDetalle(codigo)
+        If errorDetalle Then
+            Return False
+        End If
 
         ser.Abrir(sqlc)
         myTrans = sqlc.BeginTransaction(IsolationLevel.ReadCommitted, "EliminarProduccionMataderoSub")
@@ -630,7 +641,7 @@ Public Class ProduccionMataderoSub
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -675,6 +686,7 @@ Public Class ProduccionMataderoSub
     Function DsRecorrerOrigenCosto(ByVal codigo As Long) As DataTable
 
         dtOrigenCosto.Rows.Clear()
+        errorOrigenCosto = False
 
         ser.Abrir(sqlc)
         sql = ""
@@ -718,7 +730,8 @@ Public Class ProduccionMataderoSub
             da = New SqlDataAdapter(cmd)
             da.Fill(dtOrigenCosto)
         Catch ex As Exception
-
+            errorOrigenCosto = True
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -731,6 +744,7 @@ Public Class ProduccionMataderoSub
     Function DsRecorrerDetalle(ByVal codigo As Long) As DataTable
 
         dtDetalle.Rows.Clear()
+        errorDetalle = False
 
         ser.Abrir(sqlc)
         sql = ""
@@ -748,7 +762,8 @@ Public Class ProduccionMataderoSub
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDetalle)
         Catch ex As Exception
-
+            errorDetalle = True
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
