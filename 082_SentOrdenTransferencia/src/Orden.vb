@@ -337,9 +337,9 @@ Public Class Orden
             sentAudit.InsertarMovimiento("Orden de Transferencia", SucDescripcion, numtipocompro, _
                                          numero_orden, "", CStr(1), CStr(1), fecha_orden, _
                                          Now.ToShortDateString, _
-                                         "Inutilización de Orden de Transferencia", _
-                                         CStr(0), CStr(detalles.Rows.Count), CByte(0), CByte(0), _
-                                         CByte(1), codigo_usuario, codigo_empresa, cmd)
+                                         "Modificación de Orden de Transferencia", _
+                                         CStr(0), CStr(detalles.Rows.Count), CByte(0), CByte(1), _
+                                         CByte(0), codigo_usuario, codigo_empresa, cmd)
             myTrans.Commit()
             Return (True)
         Catch e As Exception
@@ -437,9 +437,10 @@ Public Class Orden
                "WHERE OD.CODPRODUCTO = P.CODPRODUCTO AND OD.CODORDENTRANSFER = " & codigo_orden & " order by OD.LINEANUMERO "
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader()
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return (dr)
         Catch e As Exception
+            ser.Cerrar(cnn)
             MsgBox(e.ToString)
         Finally
 
@@ -478,10 +479,13 @@ Public Class Orden
                   "AND E.CODEMPRESA = @EMPRE) AS VARCHAR(40))),'') AS DESESTADOPRODUCTO " & _
               "FROM PRODUCTOS P WHERE P.CODPRODUCTO = " & codigo_de_producto & " " & _
               "AND P.CODEMPRESA = " & codigo_empresa & ""
-        da = New SqlDataAdapter(sql, cnn)
-        ds = New DataSet()
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da = New SqlDataAdapter(sql, cnn)
+            ds = New DataSet()
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return (ds)
     End Function
 
@@ -516,12 +520,11 @@ Public Class Orden
 
 
             da.Fill(dt)
-            ser.Cerrar(cnn)
             Return (dt)
         Catch e As Exception
             MsgBox(e.ToString)
         Finally
-
+            ser.Cerrar(cnn)
         End Try
     End Function
 
