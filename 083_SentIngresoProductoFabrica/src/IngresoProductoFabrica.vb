@@ -60,7 +60,7 @@ Public Class IngresoProductoFabrica
                   "       @NUMEROCOMPROBANTE INTEGER, " & vbCrLf & _
                   "       @NUMERO INTEGER, " & vbCrLf & _
                   "       @CODIGO AS NUMERIC(18) " & vbCrLf & _
-                  "       SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESOPROTER), 0) + 1 FROM PRODUCCIONINGRESOPRODUCTOFABRICA) " & vbCrLf & _
+                  "       SET @CODIGO = (SELECT ISNULL(MAX(CODINGRESOPROTER), 0) + 1 FROM PRODUCCIONINGRESOPRODUCTOFABRICA WITH (UPDLOCK, HOLDLOCK)) " & vbCrLf & _
                   "       SET @CONDICION = 10 " & vbCrLf & _
                   "       SET @NUMERO = (SELECT ISNULL(D.ULTIMO+1,1) AS ULTIMO FROM DETPC D " & vbCrLf & _
                   "       WHERE D.CODEMPRESA = " & codEmpresa & " " & vbCrLf & _
@@ -466,7 +466,9 @@ Public Class IngresoProductoFabrica
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then
+                dr.Close()
+            End If
             ser.Cerrar(sqlc)
         End Try
         ' Reached only after an error. Nothing converts to 0D.
