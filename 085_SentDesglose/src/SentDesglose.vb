@@ -82,15 +82,18 @@ Public Class SentDesglose
         da = New SqlClient.SqlDataAdapter
         sql = ""
         ' The LEFT JOIN keeps a denomination that has no currency, and MONEDA is then 0. There is
-        ' no Try here, so errors reach the caller.
+        ' no Catch here, so errors reach the caller.
         sql = "SELECT RTRIM(M.DESMONEDA) AS DESMONEDA, RTRIM(B.NUMBILLETE) AS NUMBILLETE, RTRIM(M.NUMMONEDA) AS NUMMONEDA, RTRIM(B.DESBILLETE) AS DESBILLETE, RTRIM(B.IMPORTE) AS IMPORTE, ISNULL(B.CODMONEDA, 0) AS MONEDA FROM BILLETES B " & _
               "LEFT OUTER JOIN MONEDA M ON B.CODMONEDA = M.CODMONEDA WHERE B.CODBILLETE = " & codigo_de_busqueda & "  " & _
               "AND B.CODEMPRESA = " & codigo_empresa & ""
 
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
 
@@ -117,8 +120,11 @@ Public Class SentDesglose
 
         da = New SqlClient.SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return ds
     End Function
     Public Function DsRecorrerDescripcionEnv(ByVal codigo_de_busqueda As Long) As DataTable
@@ -319,21 +325,21 @@ Public Class SentDesglose
         Dim cmd As SqlClient.SqlCommand
         cmd = cnn.CreateCommand
 
-        myTrans = sqlc.BeginTransaction(IsolationLevel.ReadCommitted, "insertarEnvios")
+        myTrans = cnn.BeginTransaction(IsolationLevel.ReadCommitted, "insertarEnvios")
         cmd.Connection = cnn
         cmd.Transaction = myTrans
         Try
             sql = ""
             sql = "DECLARE @NUMEROCOMPROBANTE INTEGER, @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODENVIO), 0) + 1 FROM ENVIOS) SET @NUMEROCOMPROBANTE = @NUMENVIO" & _
             " INSERT INTO ENVIOS (CODENVIO,CODCHOFER,CODUSUARIO,CODEMPRESA,CODEMPAQUETADOR, FECHAENVIO,CODCOMPROBANTE,NUMENVIO,  FECGRA)" & _
-            vbCrLf & "VALUES (@CODIGO," & codchofer & ", " & codUsuario & ", " & vbCrLf & codEmpresa & ", " & codempaquetador & ", '" & fechaenvio & "', " & vbCrLf & codComprobante & ", numenvio, GETDATE()) " & vbCrLf & _
+            vbCrLf & "VALUES (@CODIGO," & codchofer & ", " & codUsuario & ", " & vbCrLf & codEmpresa & ", " & codempaquetador & ", '" & fechaenvio & "', " & vbCrLf & codComprobante & ", @NUMEROCOMPROBANTE, GETDATE()) " & vbCrLf & _
             "UPDATE DETPC SET ULTIMO =  @NUMEROCOMPROBANTE " & vbCrLf & "WHERE IP = @IP AND CODEMPRESA = " & codEmpresa & " " & vbCrLf & _
             "AND CODSUCURSAL = " & codSucursal & " AND CODCOMPROBANTE = " & codComprobante & " " & vbCrLf & _
             "SELECT @CODIGO AS CODIGO, @NUMEROCOMPROBANTE AS NUMERO "
             cmd.CommandText = sql
             cmd.Parameters.AddWithValue("@NUMENVIO", numenvio)
             cmd.Parameters.AddWithValue("@IP", If(codigo_ip, ""))
-            cmd.ExecuteNonQuery()
+            dr = cmd.ExecuteReader
             If dr.HasRows Then
                 dr.Read()
                 _codenvio = dr("CODIGO")
@@ -343,6 +349,7 @@ Public Class SentDesglose
 
             Dim detalleCodVenta As Integer
             Dim detalleVuelto As String
+            sql = "DECLARE @CODPRODUCTO SQL_VARIANT, @CODSUCURSAL INTEGER" & vbCrLf
             For i = 0 To detalles.Rows.Count - 1
                 detalleCodVenta = detalles.Rows(i).Item("codventa")
 
@@ -373,7 +380,7 @@ Public Class SentDesglose
         Catch ex As Exception
             Try
                 MsgBox(ex.ToString())
-                myTrans.Rollback("TipoBilleteInsertar")
+                myTrans.Rollback("insertarEnvios")
             Catch ex2 As SqlClient.SqlException
                 If Not myTrans.Connection Is Nothing Then
                     Return 0
