@@ -35,6 +35,7 @@ Public Class Contabilidad
             End Try
 
         Finally
+            cnn.Close()
         End Try
     End Function
 End Class
