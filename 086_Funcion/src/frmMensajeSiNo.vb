@@ -19,6 +19,7 @@ Public Class frmMensajeSiNo
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        Me.KeyPreview = True
     End Sub
 #End Region
 
@@ -56,10 +57,10 @@ Public Class frmMensajeSiNo
                         nodo.Attributes.GetNamedItem("value").Value = "0"
                     End If
                 End If
-                If nodo.Attributes.GetNamedItem("key").Value = "frmMensajeSiNoColor1" Then
+                If nodo.Attributes.GetNamedItem("key").Value = "frmMensajeSiNoColor1" AndAlso Me.color1 IsNot Nothing Then
                     nodo.Attributes.GetNamedItem("value").Value = Me.color1
                 End If
-                If nodo.Attributes.GetNamedItem("key").Value = "frmMensajeSiNoColor2" Then
+                If nodo.Attributes.GetNamedItem("key").Value = "frmMensajeSiNoColor2" AndAlso Me.color2 IsNot Nothing Then
                     nodo.Attributes.GetNamedItem("value").Value = Me.color2
                 End If
             End If
