@@ -87,7 +87,7 @@ Public Class Sentpromocion
             ' inside this transaction. For example, if the highest is 41 the new code is 42, and
             ' an empty table gives 1.
             sql = "DECLARE @CODIGO AS NUMERIC(18) " & vbCrLf & _
-                  "SET @CODIGO = (SELECT ISNULL(MAX(CODPROMOCION), 0) + 1 FROM PROMOCION) " & vbCrLf & _
+                  "SET @CODIGO = (SELECT ISNULL(MAX(CODPROMOCION), 0) + 1 FROM PROMOCION WITH (UPDLOCK, HOLDLOCK)) " & vbCrLf & _
                   "INSERT INTO PROMOCION(CODPROMOCION,NUMPROMOCION,CODPRODUCTO,CODLISTA,PORCEN_DESC,TOTAL_LIM_DESC,UTILIZADO_DESC,SALDO_DESC,FECHA_INICIO,FECHA_FIN ,INDEFINIDO,ESTADO,CANTIDAD,CODUSUARIO,CODEMPRESA,CODSUCURSAL,FECGRA) " & vbCrLf & _
                   "VALUES(@CODIGO, @NUMPROMOCION, @CODPRODUCTO, @CODLISTA,@PORCEN_DESC,@TOTAL_LIM_DESC,0,@SALDO_DESC," & vbCrLf & _
                   " @FECHA_INICIO,@FECHA_FIN, " & Indefinido & ", " & vbCrLf & _
@@ -245,7 +245,7 @@ Public Class Sentpromocion
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
 
-            objAuditoria.InsertarTabla("PROMOCION", codigo, "PORCENTAJE DE DESCUENTO & DESCUENTO & ", 0, 0, 1, codUsuario, codEmpresa, cmd)
+            objAuditoria.InsertarTabla("PROMOCION", codigo, "PORCENTAJE DE DESCUENTO " & DESCUENTO & " ", 0, 0, 1, codUsuario, codEmpresa, cmd)
 
             myTrans.Commit()
             Return True
@@ -310,7 +310,7 @@ Public Class Sentpromocion
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If Not dr Is Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
         Return Resultado
@@ -352,6 +352,7 @@ Public Class Sentpromocion
             da.Fill(dtDescripcion)
 
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -362,8 +363,8 @@ Public Class Sentpromocion
 
     ''' <summary>
     ''' This method opens its own connection and returns the reader still open on it. The caller
-    ''' must read and close the reader, because nothing here closes cnn. When the query fails, the
-    ''' function returns Nothing.
+    ''' must read and close the reader; closing the reader also closes cnn. When the query fails,
+    ''' cnn is closed and the function returns Nothing.
     ''' </summary>
     Public Function drPromocion(ByVal codigoProducto As Long, ByVal codigoLista As Long, ByVal codsucursal As Long, ByVal codempresa As Long) As SqlDataReader
 
@@ -392,10 +393,11 @@ Public Class Sentpromocion
             cmd = New SqlCommand(sql, cnn)
             ' CommandTimeout is in seconds, so 5000 allows about 83 minutes.
             cmd.CommandTimeout = 5000
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
 
         Catch ex As Exception
+            cnn.Close()
             MsgBox(ex.ToString)
         Finally
 
