@@ -89,8 +89,8 @@ Partial Public Class VentasPunto
             ' @PUNTOEXPEDICION and @NUMORDEN, for example "001" + "002" + "0000042" =
             ' "0010020000042". While VENTAS already holds that number for the same SERIE,
             ' CODCOMPROBANTE and NROTIMBRADO, it tries the next one. "0000042" + 1 converts to the
-            ' integer 43 and is padded back to "0000043". DETPC.ULTIMO is then set to @NUMERO,
-            ' which is the value before any skipping. NUMVENTA gets the composed string and
+            ' integer 43 and is padded back to "0000043". @NUMERO then takes the number actually
+            ' used, and DETPC.ULTIMO is set to it. NUMVENTA gets the composed string and
             ' numventatimbrado gets @NUMERO.
             sql = "DECLARE @NUMERO NUMERIC(18), @EXISTE NUMERIC(18), @NUMORDEN VARCHAR(18), " & vbCrLf & _
                     "@CONDICION INTEGER, " & vbCrLf & _
@@ -127,6 +127,7 @@ Partial Public Class VentasPunto
                     "				SET @NUMORDEN = ISNULL(REPLICATE('0',7-LEN(RTRIM(@NUMORDEN)))+ LTRIM(RTRIM(@NUMORDEN)),1) " & vbCrLf & _
                     "			END " & vbCrLf & _
                     "	END " & vbCrLf & _
+                    "SET @NUMERO = CONVERT(NUMERIC(18), @NUMORDEN) " & vbCrLf & _
                     "INSERT INTO VENTAS(CODVENTA, NUMCAJA, CODMONEDA, CODUSUARIO, CODEMPRESA, CODSUCURSAL, " & vbCrLf & _
                     "CODCLIENTE, CODCOMPROBANTE, NUMVENTA, FECHAVENTA, PORCENTAJEDESCUENTO, CODVENDEDOR, TIPOVENTA, " & vbCrLf & _
                     "COTIZACION1, COTIZACION2, MODALIDADPAGO, " & vbCrLf & _
@@ -145,7 +146,7 @@ Partial Public Class VentasPunto
                      "" & codTipoTransaccion & ", @INICIOVALIDEZTIMBRADO, @SERIE, @ORDENCOMPRA) " & vbCrLf & _
                      "UPDATE DETPC SET ULTIMO =  @numero " & vbCrLf & _
                      "WHERE IP = @CODIGOIP AND CODEMPRESA = " & codEmpresa & " " & vbCrLf & _
-                      "AND CODSUCURSAL = " & codSucursal & " AND CODCOMPROBANTE = @NUMERADORCOMPROBANTE " & vbCrLf & _
+                      "AND CODSUCURSAL = " & codSucursal & " AND CODCOMPROBANTE = @NUMERADORCOMPROBANTE AND NROTIMBRADO = @NROTIMBRADO " & vbCrLf & _
                       "SELECT @NUMERO AS NUMVENTA, @numerocomprobante AS NUMEROCOMPROBANTE "
 
             ' Parameter names must match the batch exactly. If(x, "") keeps a Nothing value from
@@ -457,8 +458,8 @@ Partial Public Class VentasPunto
                     If dr.HasRows Then
                         dr.Read()
                         CodClienteTar = dr("CODCLIENTE")
-                        dr.Close()
                     End If
+                    dr.Close()
                     cmd.Parameters.Clear()
 
                     sql = "SELECT CODCOMPROBANTE FROM TIPOCOMPROBANTE WHERE NUMTIPOCOMPRO = 'TAR' AND CODEMPRESA = " & codEmpresa & " "
@@ -468,8 +469,8 @@ Partial Public Class VentasPunto
                     If dr.HasRows Then
                         dr.Read()
                         codcomprobantetar = dr("CODCOMPROBANTE")
-                        dr.Close()
                     End If
+                    dr.Close()
 
 
                     ' The card receivable is treated as VAT-inclusive at 10%. The taxed base is
