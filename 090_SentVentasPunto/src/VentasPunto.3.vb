@@ -57,7 +57,8 @@ Partial Public Class VentasPunto
         ser = New ABD()
         cnn = New SqlConnection()
         cnn = ser.Abrir()
-        ' Both codes are taken before BeginTransaction, so they are read outside the transaction.
+        ' Both codes are taken here and taken again inside the transaction below, under locks held
+        ' until it ends.
         codigoVenta = max.MaximoMas1("CODVENTA", "VENTAS", cnn)
         Dim codIngreso As Long = max.MaximoMas1("CODINGRESO", "CAJAINGRESOS", cnn)
         costo_promedio = 0
@@ -80,6 +81,10 @@ Partial Public Class VentasPunto
         comando.Transaction = trans
 
         Try
+            comando.CommandText = "SELECT ISNULL(MAX(CODVENTA),0) + 1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)"
+            codigoVenta = comando.ExecuteScalar()
+            comando.CommandText = "SELECT ISNULL(MAX(CODINGRESO),0) + 1 FROM CAJAINGRESOS WITH (UPDLOCK, HOLDLOCK)"
+            codIngreso = comando.ExecuteScalar()
             '**************************************************************************************
             'Insertar en la tabla ventas
             '**************************************************************************************
@@ -146,7 +151,7 @@ Partial Public Class VentasPunto
                             CodTipoTransaccion & ", @INICIOVALIDEZTIMBRADO, @SERIE) " & vbCrLf & _
                     "UPDATE DETPC SET ULTIMO =  @numero " & vbCrLf & _
                         "WHERE IP = @IP AND CODEMPRESA = " & codEmpresa & " " & vbCrLf & _
-                        "AND CODSUCURSAL = " & codSucursal & " AND CODCOMPROBANTE = @NUMERADOR " & vbCrLf & _
+                        "AND CODSUCURSAL = " & codSucursal & " AND CODCOMPROBANTE = @NUMERADOR AND NROTIMBRADO = @NROTIMBRADO " & vbCrLf & _
                     "SELECT @NUMERO AS NUMVENTA, @numerocomprobante AS NUMEROCOMPROBANTE "
             comando.CommandText = sql
             comando.Parameters.Clear()
@@ -549,8 +554,8 @@ Partial Public Class VentasPunto
                     If dr.HasRows Then
                         dr.Read()
                         codCliente_tarjeta = dr("CODCLIENTE")
-                        dr.Close()
                     End If
+                    dr.Close()
 
                     sql = "SELECT CODCOMPROBANTE FROM TIPOCOMPROBANTE WHERE NUMTIPOCOMPRO = 'TAR' AND CODEMPRESA = " & codEmpresa & " "
                     comando.CommandText = sql
@@ -559,8 +564,8 @@ Partial Public Class VentasPunto
                     If dr.HasRows Then
                         dr.Read()
                         codComprobante_tarjeta = dr("CODCOMPROBANTE")
-                        dr.Close()
                     End If
+                    dr.Close()
 
                     ' The card amount is treated as a price including 10% VAT. The taxable base is
                     ' the amount divided by 1.1, rounded to whole units, and the VAT is 10% of
@@ -636,14 +641,14 @@ Partial Public Class VentasPunto
                         comando.Parameters.AddWithValue("@FECHAVCTO", "" & vencimiento)
                         comando.ExecuteNonQuery()
                         comando.Parameters.Clear()
-                        ' Due dates move 30 days, or 31 when the current date is the 1st of a
-                        ' 31-day month, so a schedule starting on 1 March stays on the 1st: 1 Mar,
+                        ' Due dates on the 1st move 31 days in a 31-day month and one calendar
+                        ' month otherwise, so a schedule starting on 1 March stays on the 1st: 1 Mar,
                         ' 1 Apr, 1 May. Other dates simply move 30 days, e.g. 15 Jan to 14 Feb.
                         If CDate(vencimiento).Day = 1 Then
                             If Date.DaysInMonth(CDate(vencimiento).Year, CDate(vencimiento).Month) = 31 Then
                                 vencimiento = CDate(vencimiento).AddDays(31)
                             Else
-                                vencimiento = CDate(vencimiento).AddDays(30)
+                                vencimiento = CDate(vencimiento).AddMonths(1)
                             End If
                         Else
                             vencimiento = CDate(vencimiento).AddDays(30)
