@@ -177,7 +177,7 @@ Partial Public Class VentasPunto
                   " @CODVEHICULO, @CODCHOFER,@TRANSPORTISTA,@RUCTRANSPORTISTA)" & vbCrLf & _
                   " UPDATE DETPC SET ULTIMO =  @numero " & vbCrLf & _
                   " WHERE IP = @IP AND CODEMPRESA = " & codEmpresa & " " & vbCrLf & _
-                  " AND CODSUCURSAL = " & codSucursal & " AND CODCOMPROBANTE = @NUMERADOR " & vbCrLf & _
+                  " AND CODSUCURSAL = " & codSucursal & " AND CODCOMPROBANTE = @NUMERADOR AND NROTIMBRADO = @NROTIMBRADO " & vbCrLf & _
                   " SELECT @NUMERO AS NUMVENTA, @numerocomprobante AS NUMEROCOMPROBANTE "
 
             cmdTranVentas.CommandText = sql
@@ -545,9 +545,9 @@ Partial Public Class VentasPunto
                     If dr.HasRows Then
                         dr.Read()
                         codComprobTarj = dr("CODCOMPROBANTE")
-                        dr.Close()
 
                     End If
+                    dr.Close()
 
                     ' The card amount is treated as including 10% VAT. Taxable = round(amount /
                     ' 1.1) and VAT = round(taxable × 10 / 100). For 55555 this gives 50505 and
@@ -596,9 +596,9 @@ Partial Public Class VentasPunto
                     cuotasAmortiza = dtTarjeta.Rows(i)("cuotas")
                     monto = drr.Item("ImporteFormaCobro")
 
-                    ' A card row with 0 instalments makes this decimal division throw, which rolls
-                    ' back the whole sale. For 100000 over 3 instalments each one is 33333.
-                    pagoAmortiza = Math.Round(monto / cuotasAmortiza, 0)
+                    ' A card row with 0 instalments gets no instalment rows. For 100000 over 3
+                    ' instalments each one is 33333.
+                    If cuotasAmortiza > 0 Then pagoAmortiza = Math.Round(monto / cuotasAmortiza, 0)
                     ' CStr formats with the current culture, so its separators are converted the
                     ' same way as the other amounts.
                     strPago = CStr(pagoAmortiza)
@@ -643,7 +643,7 @@ Partial Public Class VentasPunto
                     ' off the last instalment: 100000 over 6 gives 16667 each, 100002 in total, so
                     ' the sixth drops by 2. A shortfall is added to the first: 100000 over 3 gives
                     ' 99999, so instalment 1 gains 1.
-                    If monto <> pagoTotal Then
+                    If cuotasAmortiza > 0 AndAlso monto <> pagoTotal Then
 
                         If pagoTotal > monto Then
 
