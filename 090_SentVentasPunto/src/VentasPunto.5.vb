@@ -120,6 +120,7 @@ Partial Public Class VentasPunto
                    "		ELSE " & vbNewLine &
                    "			BEGIN " & vbNewLine &
                    "				SET @NUMORDEN = @NUMORDEN + 1 " & vbNewLine &
+                   "				SET @NUMERO = @NUMERO + 1 " & vbNewLine &
                    "				SET @NUMORDEN = ISNULL(REPLICATE('0',7-LEN(RTRIM(@NUMORDEN)))+ LTRIM(RTRIM(@NUMORDEN)),1) " & vbNewLine &
                    "			END " & vbNewLine &
                    "	END " & vbNewLine &
@@ -143,7 +144,7 @@ Partial Public Class VentasPunto
                    " " & codtipotran & ", @PINICIOVALIDEZ, @PSERIE) " & vbNewLine &
                    " UPDATE DETPC SET ULTIMO =  @numero " & vbNewLine &
                    " WHERE IP = @PIP AND CODEMPRESA = " & codEmpresa & " " & vbNewLine &
-                   " AND CODSUCURSAL = " & codSucursal & " AND CODCOMPROBANTE = @PNUMERADOR " & vbNewLine &
+                   " AND CODSUCURSAL = " & codSucursal & " AND CODCOMPROBANTE = @PNUMERADOR AND NROTIMBRADO = @PNROTIMBRADO " & vbNewLine &
                    " SELECT @NUMERO AS NUMVENTA, @numerocomprobante AS NUMEROCOMPROBANTE"
             ' One command object is reused for every statement. Parameters are cleared before each
             ' one so that names like @PCOTIZACION1 are never added twice.
@@ -491,12 +492,13 @@ Partial Public Class VentasPunto
                     e.Parameters.AddWithValue("@PCODTARJETA", ValorNumerico(dtTarjeta.Rows(X).Item("CODTARJETA")))
                     e.CommandText = sql
                     e.CommandTimeout = 999999999
+                    codClienteTarjeta = 0
                     dr = e.ExecuteReader
                     If dr.HasRows Then
                         dr.Read()
                         codClienteTarjeta = dr.Item("CODCLIENTE")
-                        dr.Close()
                     End If
+                    dr.Close()
                     e.Parameters.Clear()
 
                     sql = "SELECT CODCOMPROBANTE FROM TIPOCOMPROBANTE WHERE NUMTIPOCOMPRO = 'TAR' AND CODEMPRESA = " & codEmpresa & " "
@@ -587,15 +589,16 @@ Partial Public Class VentasPunto
                         e.Parameters.Clear()
 
                         ' Steps the due date for the next cuota. From day 1 of a 31-day month it
-                        ' adds 31, so 1 Jan becomes 1 Feb. Any other date gets 30 days, so 1 Feb
-                        ' becomes 3 Mar and 15 Jan becomes 14 Feb. fechaVcto is a String, so each
+                        ' adds 31, so 1 Jan becomes 1 Feb, and from day 1 of a shorter month one
+                        ' calendar month, so 1 Feb becomes 1 Mar. Any other date gets 30 days, so
+                        ' 15 Jan becomes 14 Feb. fechaVcto is a String, so each
                         ' step converts the date to text and back with CDate in the current
                         ' culture.
                         If CDate(fechaVcto).Day = 1 Then
                             If Date.DaysInMonth(CDate(fechaVcto).Year, CDate(fechaVcto).Month) = 31 Then
                                 fechaVcto = CDate(fechaVcto).AddDays(31)
                             Else
-                                fechaVcto = CDate(fechaVcto).AddDays(30)
+                                fechaVcto = CDate(fechaVcto).AddMonths(1)
                             End If
                         Else
                             fechaVcto = CDate(fechaVcto).AddDays(30)
