@@ -168,8 +168,8 @@ Partial Public Class VentasPunto
 
         Catch ex As Exception
             Try
-                MsgBox(ex.ToString)
                 tr.Rollback("Comprobanteventas")
+                MsgBox(ex.ToString)
             Catch exsql As SqlException
 
                 If Not tr.Connection Is Nothing Then
