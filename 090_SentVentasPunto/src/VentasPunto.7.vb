@@ -73,7 +73,7 @@ Partial Public Class VentasPunto
             cmd.ExecuteNonQuery()
 
             sql = ""
-            sql = "UPDATE VENTAS SET CODMONEDA = " & codigo_moneda & ", CODUSUARIO = " & codigo_usuario & ", CODSUCURSAL = " & codigo_sucursal & ", CODCLIENTE = " & codigo_cliente & ", CODCOMPROBANTE = " & codigo_comprobante & ", NUMVENTA = @numventa, PORCENTAJEDESCUENTO = @porcendescuento, FECHAVENTA = '" & fecha_venta & "', TIPOVENTA = '" & tipoventa & "', COTIZACION1 = @cotizacion1, COTIZACION2 = @cotizacion2, MODALIDADPAGO = @modalidad, ESTADO = @estado, TOTALEXENTA = @totalexenta, TOTALGRAVADA = @totalgravada, TOTALIVA = @totaliva, TOTALDESCUENTO = @totaldescuento, FECGRA = GETDATE() WHERE CODVENTA = " & cod_venta & ""
+            sql = "UPDATE VENTAS SET CODMONEDA = " & codigo_moneda & ", CODUSUARIO = " & codigo_usuario & ", CODSUCURSAL = " & codigo_sucursal & ", CODCLIENTE = " & codigo_cliente & ", CODCOMPROBANTE = " & codigo_comprobante & ", CODVENDEDOR = " & codvendedor & ", NUMVENTA = @numventa, PORCENTAJEDESCUENTO = @porcendescuento, FECHAVENTA = '" & fecha_venta & "', TIPOVENTA = '" & tipoventa & "', COTIZACION1 = @cotizacion1, COTIZACION2 = @cotizacion2, MODALIDADPAGO = @modalidad, ESTADO = @estado, TOTALEXENTA = @totalexenta, TOTALGRAVADA = @totalgravada, TOTALIVA = @totaliva, TOTALDESCUENTO = @totaldescuento, FECGRA = GETDATE() WHERE CODVENTA = " & cod_venta & ""
             cmd.CommandText = sql
             ' Null strings are sent as empty text, because AddWithValue with Nothing would leave
             ' the parameter unsupplied and fail the statement.
@@ -226,8 +226,11 @@ Partial Public Class VentasPunto
         End If
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return (ds)
     End Function
 
@@ -307,6 +310,7 @@ Partial Public Class VentasPunto
             dr = cmd.ExecuteReader
             Return dr
         Catch ex As Exception
+            ser.Cerrar(cnn)
             MsgBox(ex.ToString)
         Finally
         End Try
