@@ -111,11 +111,14 @@ Partial Public Class VentasPunto
             "FROM PRODUCTOS P " & _
             "WHERE P.CODPRODUCTO = " & codigo_de_producto & " AND P.CODEMPRESA = " & codigo_empresa & ""
 
-        da = New SqlClient.SqlDataAdapter(sql, cnn)
-        ds = New DataSet
+        Try
+            da = New SqlClient.SqlDataAdapter(sql, cnn)
+            ds = New DataSet
 
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
         Return ds
     End Function
@@ -137,7 +140,9 @@ Partial Public Class VentasPunto
             cmd = New SqlCommand(sql, cnn)
             dr = cmd.ExecuteReader
             Return dr
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
 
         End Try
@@ -170,7 +175,7 @@ Partial Public Class VentasPunto
 
         da = New System.Data.SqlClient.SqlDataAdapter
         sql = ""
-        sql = "SELECT PR.CODPRODUCTO, PR.CODTIPOCLIENTE, PR.CODPRIORIDAD, PR.CODMONEDA, ISNULL(PR.PRECIOVENTA,5) AS PRECIOVENTA FROM PRECIO PR WHERE PR.CODPRODUCTO = " & codigo_de_producto & " AND PR.CODEMPRESA = " & codigo_empresa & " and PR.CODTIPOCLIENTE = " & tipo_cliente & " "
+        sql = "SELECT PR.CODPRODUCTO, PR.CODTIPOCLIENTE, PR.CODPRIORIDAD, PR.CODMONEDA, ISNULL(PR.PRECIOVENTA,0) AS PRECIOVENTA FROM PRECIO PR WHERE PR.CODPRODUCTO = " & codigo_de_producto & " AND PR.CODEMPRESA = " & codigo_empresa & " and PR.CODTIPOCLIENTE = " & tipo_cliente & " "
         Try
             da = New SqlClient.SqlDataAdapter(sql, cnn)
             ds = New DataSet
@@ -179,7 +184,9 @@ Partial Public Class VentasPunto
             ser.Cerrar(cnn)
 
             Return ds
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
         End Try
     End Function
@@ -193,11 +200,14 @@ Partial Public Class VentasPunto
         sql = "" 'variable sql inicia en vacio
         sql = "SELECT  " & campo_Cod & " , rtrim(" & campo_Num & ") as " & campo_Num & " , rtrim(" & campo_Des & ") as  " & campo_Des & "  FROM " & nombre_tabla & "  WHERE CODEMPRESA = " & valor_empresa & "  AND ORDEN = 1" 'el select en SQL
 
-        da = New SqlClient.SqlDataAdapter(sql, cnn) 'asigna la consulta sql y la conexion a una consulta
-        ds = New DataSet
+        Try
+            da = New SqlClient.SqlDataAdapter(sql, cnn) 'asigna la consulta sql y la conexion a una consulta
+            ds = New DataSet
 
-        da.Fill(ds) '--> lo uso para rellenar los datos obtenidos del ADAPTADOR DA
-        ser.Cerrar(cnn)
+            da.Fill(ds) '--> lo uso para rellenar los datos obtenidos del ADAPTADOR DA
+        Finally
+            ser.Cerrar(cnn)
+        End Try
 
         Return ds 'retorna
     End Function
@@ -392,7 +402,7 @@ Partial Public Class VentasPunto
             MsgBox(ex.ToString)
 
         Finally
-            drM.Close()
+            If drM IsNot Nothing Then drM.Close()
             ser.Cerrar(cnn)
         End Try
     End Function
@@ -416,7 +426,9 @@ Partial Public Class VentasPunto
             cnn.Close()
 
             Return ds
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            cnn.Close()
         Finally
         End Try
     End Function
