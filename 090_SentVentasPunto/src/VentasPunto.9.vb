@@ -91,9 +91,8 @@ Partial Public Class VentasPunto
     End Function
 
     ''' <summary>
-    ''' Any error is swallowed by the empty Catch and Nothing is returned, so Nothing can mean
-    ''' either a failure or a call that never ran. No rows means the product has no stock row in
-    ''' that branch.
+    ''' On error it shows a message, closes the connection and returns Nothing. No rows means the
+    ''' product has no stock row in that branch.
     ''' </summary>
     Public Function Producto_Sucursal(ByVal codigo_de_producto As Long, ByVal codigo_sucursal As Long) As SqlDataReader
 
@@ -107,13 +106,16 @@ Partial Public Class VentasPunto
             cmd.Parameters.AddWithValue("@CODSUCURSAL", codigo_sucursal)
             dr = cmd.ExecuteReader
             Return dr
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
         End Try
     End Function
 
     ''' <summary>
-    ''' Errors are swallowed and Nothing is returned. The caller closes the reader it receives.
+    ''' On error it shows a message, closes the connection and returns Nothing. The caller closes
+    ''' the reader it receives.
     ''' NOMBRE is built as surname, a space, then first name.
     ''' </summary>
     Public Function TraeDatosCliente(ByVal codigo_de_cliente As Long) As SqlDataReader
@@ -127,7 +129,9 @@ Partial Public Class VentasPunto
             cmd.Parameters.AddWithValue("@CODCLIENTE", codigo_de_cliente)
             dr = cmd.ExecuteReader
             Return dr
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
         End Try
     End Function
@@ -274,6 +278,8 @@ Partial Public Class VentasPunto
 
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
+
+            numComprobante = NuevaFactura
 
             ' cmd is passed because it carries the open connection and transaction. The audit
             ' entry is written before Commit.
