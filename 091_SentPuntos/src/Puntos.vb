@@ -153,7 +153,7 @@ Public Class Puntos
                     "WHERE CODPRODUCTO = @CODPRODUCTO AND CODSUCURSAL = @CODSUCURSAL ) " & _
                     "BEGIN " & _
                     "             INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO,CODSUCURSAL,CANTIDAD,STOCKINICIAL, ULTIMOINVENTARIO, FECGRA ) " & _
-                    "            VALUES(@CODPRODUCTO,@CODSUCURSAL,@SCANT,0, CAST(@FECHA AS DATETIME), '" & Ultimocanje & "' ) " & _
+                    "            VALUES(@CODPRODUCTO,@CODSUCURSAL,-CAST(@SCANT AS NUMERIC(18,5)),0, CAST(@FECHA AS DATETIME), '" & Ultimocanje & "' ) " & _
                     "END " & _
                     "ELSE " & _
                     "BEGIN " & _
@@ -183,7 +183,7 @@ Public Class Puntos
                                         , funcion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", codigoSucursal, codigoEmpresa) _
                                         , funcion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "CODCOMPROBANTE", codigoComprobante, codigoEmpresa) & " " _
                                         , nro_retiro & " " _
-                                        , funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA", 1, codigoEmpresa) _
+                                        , funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA", codigoMoneda, codigoEmpresa) _
                                         , 1, 1, fechaRetiro _
                                         , Now.ToShortDateString _
                                         , "" _
@@ -283,7 +283,7 @@ Public Class Puntos
                     ", CODCLIENTE = " & codCliente & _
                     ", CODCOMPROBANTE = " & codigo_comprobante & _
                     ", NUMCANJEPUNTOS = @NUMERO, " & _
-                    "FECHAAJUSTE = @FECHA, " & _
+                    "FECHARETIRO = @FECHA, " & _
                     "SALDOPUNTOS = @PSALDO" & _
                     ", TOTALPUNTOS = @PTOTAL" & _
                     ", PUNTOSCANJEADOS = @PCANJEADOS" & _
@@ -317,7 +317,7 @@ Public Class Puntos
                 cmd.Parameters.AddWithValue("@DPUNTO" & i, puntounitario)
                 cmd.Parameters.AddWithValue("@DTOTAL" & i, totalpuntosretirados)
 
-                sql = sql & "INSERT INTO CANJEPUNTOSDET (CODPRODUCTO, CODCANJEPUNTOSDET, CANTIDAD, PUNTOUNITARIO, TOTALPUNTO, LINEANUMERO) " & _
+                sql = sql & "INSERT INTO CANJEPUNTOSDET (CODPRODUCTO, CODCANJEPUNTOS, CANTIDAD, PUNTOUNITARIO, TOTALPUNTO, LINEANUMERO) " & _
                             "VALUES (@DPROD" & i & ", " & cod_Ajuste & ", @DCANT" & i & ", @DPUNTO" & i & ", @DTOTAL" & i & ", " & i & " )"
             Next
             cmd.CommandText = sql
@@ -342,6 +342,7 @@ Public Class Puntos
                     "WHERE CODPRODUCTO = @CODPRODUCTO AND CODSUCURSAL = @CODSUCURSAL ) " & _
                     "BEGIN " & _
                     "             INSERT INTO PRODUCTOSUCURSAL(CODPRODUCTO,CODSUCURSAL,CANTIDAD,STOCKINICIAL, ULTIMOINVENTARIO,FECGRA )" & _
+                    "            VALUES(@CODPRODUCTO,@CODSUCURSAL,-CAST(@SCANT AS NUMERIC(18,5)),0, CAST(@FECHA AS DATETIME), GETDATE() ) " & _
                     "END " & _
                     "ELSE " & _
                     "BEGIN " & _
@@ -398,9 +399,9 @@ Public Class Puntos
                              ByVal puntos As String, _
                              ByVal vigente As Integer, ByVal codUsuario As Long, ByVal codEmpresa As Long) As Boolean
 
-        ' -1 is stored as 0; any other value is stored as given.
+        ' -1 is stored as 1; any other value is stored as given.
         If vigente = -1 Then
-            vigente = 0
+            vigente = 1
         End If
 
         Call ser.Abrir(sqlc)
@@ -784,8 +785,8 @@ Public Class Puntos
             ' with a NULL end can match only through FECHAVIGENCIADESDE BETWEEN @DESDE AND @HASTA,
             ' since comparisons with NULL are never true.
             sql = " SELECT FECHAVIGENCIADESDE, FECHAVIGENCIAHASTA " & _
-              " FROM SALARIO " & _
-              " WHERE(CODEMPLEADO = " & codigo & ") " & _
+              " FROM CONFPUNTOS " & _
+              " WHERE(CODCONFPUNTOS <> " & codigo & ") " & _
               " AND ((@DESDE >= FECHAVIGENCIADESDE AND " & _
               " @HASTA <= FECHAVIGENCIAHASTA) " & _
               " OR(@DESDE BETWEEN FECHAVIGENCIADESDE AND FECHAVIGENCIAHASTA) /* FECHAINICIO*/ " & _
