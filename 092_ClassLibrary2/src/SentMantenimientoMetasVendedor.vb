@@ -266,6 +266,7 @@ Public Class SentMantenimientoMetasVendedor
             da = New SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -300,9 +301,9 @@ Public Class SentMantenimientoMetasVendedor
             Catch ex As Exception
             Finally
                 dr.Close()
-                ser.Cerrar(sqlc)
             End Try
         Finally
+            ser.Cerrar(sqlc)
         End Try
     End Function
 
@@ -343,9 +344,9 @@ Public Class SentMantenimientoMetasVendedor
             Catch ex As Exception
             Finally
                 dr.Close()
-                ser.Cerrar(sqlc)
             End Try
         Finally
+            ser.Cerrar(sqlc)
         End Try
     End Function
 
