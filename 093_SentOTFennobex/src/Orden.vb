@@ -196,6 +196,9 @@ Public Class Orden
         cmd.Connection = sqlc
         cmd.Transaction = myTrans
         Try
+            sql = "DELETE FROM COMIBANDETALLE WHERE CODOPERACION = @codoperacion "
+            cmd.Parameters.Clear()
+            cmd.Parameters.AddWithValue("@codoperacion", codOperacion)
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
             For x = 0 To dtDetalle.Rows.Count - 1
@@ -718,7 +721,11 @@ Public Class Orden
         da = New SqlDataAdapter
 
         sql = ""
-        sql = " SELECT agecod FROM COMIBAN  WHERE CODOPERACION MES = '" & mes & "' AND ANHO = '" & ano & "'  "
+        sql = " SELECT D.agecod FROM COMIBAN C INNER JOIN COMIBANDETALLE D ON D.CODOPERACION = C.CODOPERACION  WHERE C.MES = @mes AND C.ANHO = @anho AND D.AGECOD = @agecod  "
+        cmd.Parameters.Clear()
+        cmd.Parameters.AddWithValue("@mes", mes)
+        cmd.Parameters.AddWithValue("@anho", ano)
+        cmd.Parameters.AddWithValue("@agecod", agecod)
 
         Try
             cmd.Connection = sqlc
@@ -758,6 +765,7 @@ Public Class Orden
 
 #Region "DsRecorrerDetalle"
     Public Function DsRecorrerDetalle(ByVal codigo As Long) As DataTable
+        If dt Is Nothing Then dt = New DataTable("DETALLE")
         dt.Rows.Clear()
         ser.Abrir(sqlc)
         sql = ""
@@ -1491,7 +1499,7 @@ Public Class Orden
             Dim lin As Integer = dtDetalle.Rows.Count + 1
             Estado = 0
             sql = ""
-            sql = " INSERT INTO COMIBANDETALLE(CODOPERACION, supcod , supervisor, agecod , cedula , interb , telefono , agente , nombre , nombres, nombreb , facant , descant , saldoant , comision , factura , descuento , pago , pagoban , /**/ pagobansu , /**/ pagoche , pagoefe , tcash , deposito , retencion , apagar , arecuperar , nopag , anho , mes , activo , nroremision , multa,  LINEANUMERO, estado, codusuario, codsecuencia)      VALUES(" & CODOPERACION & ", @supcod, @supervisor, @agecod, @cedula, @interb, @telefono, @agente, @nombre, @nombres, @nombreb, @facant, @descant, @saldoant, @comision, @factura, @descuento, @pago, " & 0 & ", /**/ " & 0 & ", /**/ " & 0 & ", " & 0 & ", " & 0 & ", " & 0 & ", @retencion, @apagar, " & 0 & ", " & 0 & ", @anho, @mes, 1, '0', 0, " & lin & ", @estado, " & codUsuario & ", 0)"
+            sql = " INSERT INTO COMIBANDETALLE(CODOPERACION, supcod , supervisor, agecod , cedula , interb , telefono , agente , nombre , nombres, nombreb , facant , descant , saldoant , comision , factura , descuento , pago , pagoban , /**/ pagobansu , /**/ pagoche , pagoefe , tcash , deposito , retencion , apagar , arecuperar , nopag , anho , mes , activo , nroremision , multa,  LINEANUMERO, estado, codusuario, codsecuencia)      VALUES(" & CODOPERACION & ", @supcod, @supervisor, @agecod, @cedula, @interb, @telefono, @agente, @nombre, @nombres, @nombreb, @facant, @descant, @saldoant, @comision, @factura, @descuento, @pago, " & 0 & ", /**/ " & 0 & ", /**/ " & 0 & ", " & 0 & ", " & 0 & ", " & 0 & ", @retencion, @apagar, " & 0 & ", " & 0 & ", @anho, @mes, 1, '0', @multa, " & lin & ", @estado, " & codUsuario & ", 0)"
             cmd.Parameters.Clear()
             cmd.Parameters.AddWithValue("@supcod", supcod)
             cmd.Parameters.AddWithValue("@supervisor", supervisor)
@@ -1515,6 +1523,7 @@ Public Class Orden
             cmd.Parameters.AddWithValue("@anho", anho)
             cmd.Parameters.AddWithValue("@mes", mes)
             cmd.Parameters.AddWithValue("@estado", Estado)
+            cmd.Parameters.AddWithValue("@multa", multa)
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
             myTrans.Commit()
