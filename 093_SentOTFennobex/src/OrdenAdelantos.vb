@@ -72,7 +72,7 @@ Public Class OrdenAdelantos
 
     Public Function Insertar(ByVal codEmpresa As Long, ByVal codUsuario As Long, ByVal mes As String, ByVal anho As String, ByVal dtDetalle As DataTable, ByVal FechaAdelanto As String) As Boolean
 
-        Dim codigo As Long = funcion.Maximo("CODOPERACION", "ADELANTOS") + 1
+        Dim codigo As Long
 
         ser.Abrir(sqlc)
         myTrans = sqlc.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarImportarDatos")
@@ -80,6 +80,10 @@ Public Class OrdenAdelantos
         cmd.Transaction = myTrans
 
         Try
+
+            cmd.Parameters.Clear()
+            cmd.CommandText = "SELECT ISNULL(MAX(CODOPERACION), 0) + 1 FROM ADELANTOS WITH (UPDLOCK, HOLDLOCK)"
+            codigo = Convert.ToInt64(cmd.ExecuteScalar())
 
             sql = ""
             sql = "INSERT INTO ADELANTOS(CODOPERACION,MES,ANHO, FECGRA, CODUSUARIO, CODEMPRESA,  FECHAADELANTO) " & _
@@ -430,6 +434,7 @@ Public Class OrdenAdelantos
     End Function
 
     Public Function DsRecorrerDetalle(ByVal codigo As Long) As DataTable
+        If dt Is Nothing Then dt = New DataTable("DETALLE")
         dt.Rows.Clear()
 
         ser.Abrir(sqlc)
@@ -1161,6 +1166,7 @@ Public Class OrdenAdelantos
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtFormaPago)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -1259,7 +1265,7 @@ Public Class OrdenAdelantos
             Dim codcliente As String
             Dim limcredito As Double
             For fila As Integer = 0 To dtSaldoCliente.Rows.Count - 1
-                saldofactura = dtSaldoCliente.Rows(fila)("SALDOFACTURA")
+                If Not IsDBNull(dtSaldoCliente.Rows(fila)("SALDOFACTURA")) Then saldofactura = dtSaldoCliente.Rows(fila)("SALDOFACTURA")
             Next
 
             codcliente = funcion.Descripcion_Tabla("CODCLIENTE", "CLIENTES", "CODPROVEEDOR", codproveedor, codEmpresa)
@@ -1278,7 +1284,7 @@ Public Class OrdenAdelantos
             End If
 
         Catch ex As Exception
-            Return True
+            Return False
         Finally
             ser.Cerrar(sqlc)
         End Try
