@@ -32,7 +32,7 @@ Public Class sentTecnicos
             ' The new CODTECNICO is one more than the highest in the whole table, across all
             ' companies; an empty table gives 1, and a maximum of 41 gives 42.
             sql = "DECLARE @CODIGO AS NUMERIC(18) " &
-                  "SET @CODIGO = (SELECT ISNULL(MAX(CODTECNICO), 0) + 1 FROM TECNICOS) " &
+                  "SET @CODIGO = (SELECT ISNULL(MAX(CODTECNICO), 0) + 1 FROM TECNICOS WITH (UPDLOCK, HOLDLOCK)) " &
                   "INSERT INTO TECNICOS(CODTECNICO, NUMTECNICO, DESTECNICO, CODUSUARIO, CODEMPRESA, FECGRA) " &
                   "VALUES(@CODIGO, @NUMTECNICO, @DESTECNICO, " & codUsuario & ", " & codEmpresa & ", GETDATE())"
 
