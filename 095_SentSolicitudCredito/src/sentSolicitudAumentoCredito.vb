@@ -129,7 +129,7 @@ Public Class sentSolicitudAumentoCredito
             cmd.Parameters.AddWithValue("@TELEFONO", If(telefono, ""))
             cmd.Parameters.AddWithValue("@CELULAR", If(celular, ""))
             cmd.Parameters.AddWithValue("@CEDULA", If(nrocedula, ""))
-            cmd.Parameters.AddWithValue("@USUARIO", ValorParametro(Usuario))
+            cmd.Parameters.AddWithValue("@USUARIO", ValorParametro(strCodUsuario))
             cmd.Parameters.AddWithValue("@CODSUPERVISOR", ValorParametro(strCodsupervisor))
             cmd.Parameters.AddWithValue("@PORCENCOMI", ValorParametro(porcentaje))
             cmd.Parameters.AddWithValue("@PORCENCOMIOFERTA", ValorParametro(porcentajeOferta))
