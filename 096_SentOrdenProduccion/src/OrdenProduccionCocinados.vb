@@ -43,11 +43,11 @@ Public Class OrdenProduccionCocinados
                   "@CODIGO AS NUMERIC(18) " & vbCrLf & _
                   "SET @CODIGO = (SELECT ISNULL(MAX(CODORDENPROD), 0) + 1 FROM ORDENPRODCOCINADO) " & vbCrLf & _
                   "SET @CONDICION = 10 " & vbCrLf & _
-                  "SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1, 1) AS ULTIMO FROM DETPC D " & vbCrLf & _
+                  "SET @NUMORDEN = ISNULL((SELECT D.ULTIMO+1 AS ULTIMO FROM DETPC D " & vbCrLf & _
                   "WHERE D.CODEMPRESA = " & codEmpresa & " " & vbCrLf & _
                   "AND D.CODSUCURSAL = " & codSucursalPertenece & " " & vbCrLf & _
                   "AND D.IP = @IP " & vbCrLf & _
-                  "AND D.CODCOMPROBANTE = " & codComprobante & ") " & vbCrLf & _
+                  "AND D.CODCOMPROBANTE = " & codComprobante & "), 1) " & vbCrLf & _
                   "WHILE @CONDICION = 10 " & vbCrLf & _
                   "BEGIN " & vbCrLf & _
                   "SELECT @EXISTE=ISNULL(MAX(CODORDENPROD),0) FROM ORDENPRODCOCINADO " & vbCrLf & _
@@ -421,7 +421,7 @@ Public Class OrdenProduccionCocinados
         ' sort by the current PS.CANTIDAD, not the computed one.
         If fecha <> Now.ToShortDateString Then
             sql = "SELECT PS.CODSUCURSAL, RTRIM(S.NUMSUCURSAL) AS NUMSUCURSAL, RTRIM(S.DESSUCURSAL) AS DESSUCURSAL, " & _
-              "ISNULL(DBO.FN_STOCK_SUCURSAL(" & codigo_Sucursal & ", PS.CODPRODUCTO, CAST(@FECHA AS DATETIME), " & CODPOLLITO & ", " & CODPOLLO & "), 0) AS CANTIDAD " & _
+              "ISNULL(DBO.FN_STOCK_SUCURSAL(PS.CODSUCURSAL, PS.CODPRODUCTO, CAST(@FECHA AS DATETIME), " & CODPOLLITO & ", " & CODPOLLO & "), 0) AS CANTIDAD " & _
               "FROM PRODUCTOSUCURSAL PS " & _
               "INNER JOIN SUCURSAL S ON S.CODSUCURSAL = PS.CODSUCURSAL " & _
               "WHERE S.CODSUCURSALPERTENECE = " & codigo_Sucursal & " AND PS.CODPRODUCTO = " & codigo_producto & " " & _
