@@ -173,12 +173,15 @@ Public Class frmTalle
         sql = ""
         ' The ORDER BY returns the codes sorted by NumTalle for the list.
         sql = "SELECT NUMTALLE FROM Talle WHERE CodEmpresa = " & CStr(Codigo_De_Empresa) & " ORDER BY NumTalle"
-        da = New SqlDataAdapter(sql, cnn)
-        ds = New DataSet
-        da.Fill(ds)
-        ' The DataSet keeps its rows after the connection closes, so callers can read it without a
-        ' database connection.
-        ser.Cerrar(cnn)
+        Try
+            da = New SqlDataAdapter(sql, cnn)
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            ' The DataSet keeps its rows after the connection closes, so callers can read it without a
+            ' database connection.
+            ser.Cerrar(cnn)
+        End Try
         Return ds
         '_____________________________________________________________________________
     End Function
@@ -192,12 +195,15 @@ Public Class frmTalle
         sql = ""
         ' RTRIM strips trailing blanks, so a stored 'XL  ' is returned as 'XL'.
         sql = "SELECT RTRIM(NUMTalle) as NUMTalle, RTRIM(DesTalle) as DesTalle FROM Talle WHERE NumTalle = @NumTalle AND CodEmpresa = " & CStr(Codigo_De_Empresa) & "  "
-        da = New SqlDataAdapter(sql, cnn)
-        da.SelectCommand.Parameters.AddWithValue("@NumTalle", If(Codigo_De_Talle, ""))
-        ds = New DataSet
-        da.Fill(ds)
-        ' The filled DataSet holds its rows after the connection is closed here.
-        ser.Cerrar(cnn)
+        Try
+            da = New SqlDataAdapter(sql, cnn)
+            da.SelectCommand.Parameters.AddWithValue("@NumTalle", If(Codigo_De_Talle, ""))
+            ds = New DataSet
+            da.Fill(ds)
+        Finally
+            ' The filled DataSet holds its rows after the connection is closed here.
+            ser.Cerrar(cnn)
+        End Try
         Return ds
         '_____________________________________________________________________________
     End Function
@@ -214,12 +220,13 @@ Public Class frmTalle
         Try
 
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             ' The connection stays open because the returned reader reads through it, so the
             ' caller must finish with the reader and close it.
             Return dr
         Catch
-
+            ser.Cerrar(cnn)
+            Throw
         Finally
         End Try
         '****************************************************************************
