@@ -246,6 +246,7 @@ Public Class DebitosCliente
         cmd.Connection = cnn
         cmd.Transaction = myTrans
 
+        Try
         'OBTENER FECHAS.
         b = Date.Parse(Now, formato)
         strFecha = b
@@ -317,10 +318,13 @@ Public Class DebitosCliente
         If Me.InsertardetalleMIVA(detalle_tabla_iva, myTrans, cnn, cmd, , , cod_venta) = True Then
             myTrans.Commit()
         Else
-            myTrans.Rollback("ComprobanteCompras")
+            myTrans.Rollback("Comprobanteventas")
         End If
 
         Return True
+        Finally
+            cnn.Close()
+        End Try
     End Function
 
     Public Function DsRecorrerCodigo(ByVal codigo_empresa As Long) As DataSet
@@ -335,8 +339,11 @@ Public Class DebitosCliente
 
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        cnn.Close()
+        Try
+            da.Fill(ds)
+        Finally
+            cnn.Close()
+        End Try
         Return ds
     End Function
 
@@ -363,8 +370,11 @@ Public Class DebitosCliente
             & " and v.codvendedor = vd.codvendedor "
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        cnn.Close()
+        Try
+            da.Fill(ds)
+        Finally
+            cnn.Close()
+        End Try
         Return ds
     End Function
 
@@ -381,12 +391,12 @@ Public Class DebitosCliente
             & " FROM VENTASCONFIG V WHERE V.CODEMPRESA = " & Codigo_Empresa & ""
         Try
             cmd = New SqlCommand(sql, cnn)
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Return dr
-        Catch
-        Finally
-            dr.Close()
+        Catch ex As Exception
+            MsgBox(ex.Message)
             cnn.Close()
+            Return Nothing
         End Try
     End Function
 
@@ -403,8 +413,11 @@ Public Class DebitosCliente
 
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        cnn.Close()
+        Try
+            da.Fill(ds)
+        Finally
+            cnn.Close()
+        End Try
         Return ds
     End Function
 
@@ -615,8 +628,11 @@ Public Class DebitosCliente
             da.SelectCommand.Parameters.AddWithValue("@CODVENTA", Codigo_Ventas)
         End If
         ds = New DataSet
-        da.Fill(ds)
-        cnn.Close()
+        Try
+            da.Fill(ds)
+        Finally
+            cnn.Close()
+        End Try
         Return ds
     End Function
 End Class
