@@ -78,7 +78,7 @@ Public Class Proveedor
             sql = ""
             ' The new key is the highest CODPROVEEDOR in the whole table plus one, whatever the
             ' company. An empty table gives 1, and a maximum of 41 gives 42.
-            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODPROVEEDOR), 0) + 1 FROM PROVEEDOR) INSERT INTO PROVEEDOR(CODPROVEEDOR, NUMPROVEEDOR, NOMBRE, APELLIDO, NUMCEDULA, RUC, DIRECCION, CODZONA, CODCIUDAD, TELEFONO, CELULAR, FAX, EMAIL, WEB, CODPLANCUENTA, OBSERVACION, CODCOMPROBANTE,CODCONDICION,CODPLANCUENTACHEQUE, PLAZOENTREGA,CANTIDADDIAS, BENEFICIARIO, CODUSUARIO, CODEMPRESA, FECGRA) VALUES(@CODIGO, @NUMPROVEEDOR, @NOMBRE, @APELLIDO, @NUMCEDULA, @RUC, @DIRECCION, @CODZONA, @CODCIUDAD ,  @TELEFONO, @CELULAR, @FAX, @EMAIL, @WEB, @CODPLANCUENTA, @OBSERVACION, "
+            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODPROVEEDOR), 0) + 1 FROM PROVEEDOR WITH (UPDLOCK, HOLDLOCK)) INSERT INTO PROVEEDOR(CODPROVEEDOR, NUMPROVEEDOR, NOMBRE, APELLIDO, NUMCEDULA, RUC, DIRECCION, CODZONA, CODCIUDAD, TELEFONO, CELULAR, FAX, EMAIL, WEB, CODPLANCUENTA, OBSERVACION, CODCOMPROBANTE,CODCONDICION,CODPLANCUENTACHEQUE, PLAZOENTREGA,CANTIDADDIAS, BENEFICIARIO, CODUSUARIO, CODEMPRESA, FECGRA) VALUES(@CODIGO, @NUMPROVEEDOR, @NOMBRE, @APELLIDO, @NUMCEDULA, @RUC, @DIRECCION, @CODZONA, @CODCIUDAD ,  @TELEFONO, @CELULAR, @FAX, @EMAIL, @WEB, @CODPLANCUENTA, @OBSERVACION, "
             ' Zero is written as a SQL NULL and any other value goes into the text as a number.
             ' These two pieces must stay in the order CODCOMPROBANTE, CODCONDICION to match the
             ' column list.
@@ -341,8 +341,8 @@ Public Class Proveedor
               "ISNULL(RTRIM(TC.DESCOMPROBANTE), ' ') AS DESCOMPROBANTE, " & _
               "ISNULL(CC.CODCONDICION, 0) AS CODCONDICION, ISNULL(RTRIM(CC.NUMCONDICION), ' ') AS NUMCONDICION, " & _
               "ISNULL(RTRIM(CC.DESCONDICION), ' ') AS DESCONDICION, " & _
-              "ISNULL(PC.CODPLANCUENTA, 0) AS CUENTACHEQUE, ISNULL(RTRIM(PC.NUMPLANCUENTA), ' ') AS NUMCUENTACHEQUE, " & _
-              "ISNULL(RTRIM(PC.DESPLANCUENTA), ' ') AS DESCUENTACHEQUE, " & _
+              "ISNULL(PCH.CODPLANCUENTA, 0) AS CUENTACHEQUE, ISNULL(RTRIM(PCH.NUMPLANCUENTA), ' ') AS NUMCUENTACHEQUE, " & _
+              "ISNULL(RTRIM(PCH.DESPLANCUENTA), ' ') AS DESCUENTACHEQUE, " & _
               "RTRIM(P.OBSERVACION) AS OBSERVACION, ISNULL(RTRIM(P.NROTIMBRADO), ' ') AS NROTIMBRADO, CONVERT(VARCHAR(10), " & _
               "P.VALIDEZ, 103) AS VALIDEZ,ISNULL(RTRIM(P.EXENTO), ' ') AS EXENTO, P.CANTIDADDIAS ,P.PLAZOENTREGA  , ISNULL((TID.CODIDENTIFICACION), 0) AS TIPOIDENTIFICACION, " & _
               "RTRIM(isnull(TID.DESCRIPCION,'NO ASIGNADO')) AS DESCRIPCION " & vbCrLf & _
@@ -350,6 +350,7 @@ Public Class Proveedor
               "ON P.CODZONA = Z.CODZONA LEFT OUTER JOIN CIUDAD C ON P.CODCIUDAD = C.CODCIUDAD LEFT OUTER JOIN PLANCUENTAS PC ON " & _
               "P.CODPLANCUENTA = PC.CODPLANCUENTA LEFT OUTER JOIN TIPOCOMPROBANTE TC ON " & _
               "P.CODCOMPROBANTE = TC.CODCOMPROBANTE LEFT OUTER JOIN CONDICIONPAGO CC ON P.CODCONDICION = CC.CODCONDICION " & _
+              " LEFT OUTER JOIN PLANCUENTAS PCH ON P.CODPLANCUENTACHEQUE = PCH.CODPLANCUENTA " & _
               " LEFT OUTER JOIN TIPOIDENTIFICACION TID ON P.CODIDENTIFICACION = TID.CODIDENTIFICACION " & vbCrLf & _
               "WHERE P.CODPROVEEDOR = " & codigo & " "
         Try
@@ -386,6 +387,9 @@ Public Class Proveedor
             da = New SqlDataAdapter(cmd)
             da.Fill(dtZona)
         Catch ex As Exception
+            MsgBox(ex.ToString)
+        Finally
+            ser.Cerrar(sqlc)
         End Try
         Return dtZona
     End Function
@@ -412,7 +416,9 @@ Public Class Proveedor
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then
+                dr.Close()
+            End If
             ser.Cerrar(sqlc)
         End Try
         Return CStr(numero)
@@ -436,6 +442,8 @@ Public Class Proveedor
             da.Fill(dtContacto)
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            ser.Cerrar(sqlc)
         End Try
         Return dtContacto
     End Function
