@@ -169,6 +169,9 @@ Public Class Ticket
     Public Sub ImprimirTicket(ByVal nombreimpresora)
         ' NombreFuente and TamañoFuente must be set before printing. The size is in points, not in
         ' the millimetre page unit.
+        If Not (printFont Is Nothing) Then
+            printFont.Dispose()
+        End If
         printFont = New Font(Fuente, Tamaño, FontStyle.Regular)
 
         Dim objImprimirAdelante As New System.Drawing.Printing.PrintDocument()
@@ -176,6 +179,7 @@ Public Class Ticket
         AddHandler objImprimirAdelante.PrintPage, AddressOf doc_printpage
         ' HasMorePages is never set, so the whole ticket is drawn on a single page.
         objImprimirAdelante.Print()
+        objImprimirAdelante.Dispose()
     End Sub
     Private Sub doc_printpage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         ' With millimetres, the image point, margins, TopMargin and printFont.GetHeight(Grafico)
