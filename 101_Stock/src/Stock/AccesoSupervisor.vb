@@ -136,8 +136,7 @@ Partial Public Class AccesoSupervisor
 			NivelDevuelto = Principal.funcion.Descripcion_Tabla("NIVELCUENTA", "USUARIO", "CODUSUARIO", TextBox1.Tag, EmpCodigo)
 			If NivelDevuelto < 2 Then
 				ModuloCodigo = "CANCELAR VENTAS"
-				Dim passwordFiltro As String = TextBox2.Text.Trim().Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]")
-				Dim codigoUsuario As Integer = funcion.ExecuteScalar("SELECT TOP 1 ISNULL(CODUSUARIO,0) FROM USUARIO WHERE PASSUSUARIO LIKE '" & passwordFiltro & "'")
+				Dim codigoUsuario As Integer = CInt(TextBox1.Tag)
 				If Principal.funcion.Entrar_OpciondeMenu(codigoUsuario, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
 					Me.Acceso = False
 					NivelDevuelto = 0
@@ -172,7 +171,7 @@ Partial Public Class AccesoSupervisor
 				End If
 			End If
 		Else
-			MsgBox("Password incorrecto!      ", MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.MsgBoxSetForeground)
+			MsgBox("Password incorrecto!      ", MsgBoxStyle.Critical Or MsgBoxStyle.MsgBoxSetForeground)
 			TextBox2.Focus()
 			If veces = 3 Then
 				NivelDevuelto = 0
