@@ -142,23 +142,8 @@ Partial Public Class AccesoSupervisorPermiso
     End Sub
 
     Private Sub btnCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelar.Click
-        If TextBox2.Text = funcion.Descripcion_Tabla("PASSUSUARIO", "USUARIO", "CODUSUARIO", TextBox1.Tag, EmpCodigo) Then
-            NivelDevuelto = funcion.Descripcion_Tabla("NIVELCUENTA", "USUARIO", "CODUSUARIO", TextBox1.Tag, EmpCodigo)
-            If NivelDevuelto = 1 Or NivelDevuelto = 2 Then
-                Acceso = False
-                Call Me.SentAuditoria.CancelarMovimiento("Ventas", funcion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", SucCodigo, EmpCodigo), _
-               "", "", "", "", "", "", "", Texto & " USUARIO = " & funcion.Descripcion_Tabla("DESUSUARIO", "USUARIO", "CODUSUARIO", UsuCodigo, EmpCodigo) & " - AUTORIZADO POR = " & funcion.Descripcion_Tabla("DESUSUARIO", "USUARIO", "CODUSUARIO", TextBox1.Tag, EmpCodigo) & "", "", "", 0, 0, 0, 1, CLng(TextBox1.Tag), EmpCodigo)
-                Me.Close()
-            Else
-                NivelDevuelto = 0
-                Call Me.SentAuditoria.CancelarMovimiento("Ventas", funcion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", SucCodigo, EmpCodigo), _
-               "", "", "", "", "", "", "", Texto & " USUARIO = " & funcion.Descripcion_Tabla("DESUSUARIO", "USUARIO", "CODUSUARIO", UsuCodigo, EmpCodigo) & "", "", "", 0, 0, 0, 1, CLng(TextBox1.Tag), EmpCodigo)
-                MsgBox("El usuario no tiene permiso!!!")
-            End If
-        Else
-            MsgBox("Password incorrecto!      ", MsgBoxStyle.MsgBoxSetForeground Or MsgBoxStyle.Exclamation)
-            TextBox2.Focus()
-        End If
+        Acceso = False
+        Me.Close()
     End Sub
 
     Private Sub btnAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAceptar.Click
