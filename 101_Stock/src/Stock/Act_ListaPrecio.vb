@@ -314,6 +314,7 @@ Partial Public Class Act_ListaPrecio
                 TxtMoneda4.Focus()
             Else
                 If TxtMoneda21.Text = "" Then
+                    txtFocus.Text = "nolimpiar"
                     Exit Sub
                 End If
                 If TxtMoneda23.Text = "" Then
