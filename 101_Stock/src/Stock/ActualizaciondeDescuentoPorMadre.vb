@@ -30,7 +30,7 @@ Partial Public Class ActualizaciondeDescuentoPorMadre
     '''''''''''''para el manejo de color''''''''''''''''''''''
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         ' Repaints the gradient with the new colour. The colour names are kept so _Closing can
-        ' write them back, and Color.FromName reads them again on load.
+        ' write them back, and Funcion.AColor reads them again on load.
         Refresh()
         Color1 = Me.TopLeftColor.Color.Name.ToString
         Color2 = Me.BottomRightColor.Color.Name.ToString
@@ -73,10 +73,10 @@ Partial Public Class ActualizaciondeDescuentoPorMadre
         For Each x In xDoc.Item("configuration").Item("Usuario")
             If x.Name = "add" Then
                 If x.Attributes.GetNamedItem("key").Value = "ActualizarPrecioVentaColor1" Then
-                    Me.TopLeftColor.Color = Color.FromName(x.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(x.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If x.Attributes.GetNamedItem("key").Value = "ActualizarPrecioVentaColor2" Then
-                    Me.BottomRightColor.Color = Color.FromName(x.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(x.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
