@@ -834,21 +834,21 @@ BottomRightColor.ColorChanged
             End If
         End If
         If TextBox3.Text.Length <> 0 And TextBox4.Text.Length <> 0 Then
-            If TextBox4.Text < TextBox3.Text Then
+            If HastaMenorNumerico(TextBox3.Text, TextBox4.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox4.Focus()
                 Return False
             End If
         End If
         If TextBox5.Text.Length <> 0 And TextBox6.Text.Length <> 0 Then
-            If TextBox6.Text < TextBox5.Text Then
+            If HastaMenorNumerico(TextBox5.Text, TextBox6.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox6.Focus()
                 Return False
             End If
         End If
         If TextBox7.Text.Length <> 0 And TextBox8.Text.Length <> 0 Then
-            If TextBox8.Text < TextBox7.Text Then
+            If HastaMenorNumerico(TextBox7.Text, TextBox8.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox8.Focus()
                 Return False
@@ -882,6 +882,16 @@ BottomRightColor.ColorChanged
     ''' </summary>
     Private Function TextoSql(ByVal valor As String) As String
         Return Replace(valor, "'", "''")
+    End Function
+
+    ''' <summary>
+    ''' Compares as numbers when both ends are numeric, as the filter does; otherwise as text.
+    ''' </summary>
+    Private Function HastaMenorNumerico(ByVal desde As String, ByVal hasta As String) As Boolean
+        If IsNumeric(desde) AndAlso IsNumeric(hasta) Then
+            Return CDec(hasta) < CDec(desde)
+        End If
+        Return hasta < desde
     End Function
 
     ''' <summary>
