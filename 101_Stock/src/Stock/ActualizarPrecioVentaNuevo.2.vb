@@ -635,7 +635,7 @@ Partial Public Class ActualizarPrecioVentaNuevo
         ' them as the product counts of the two sets.
         If Label36.Tag = Label37.Tag Then
 
-            Dim frm As New frmMensaje
+            Using frm As New frmMensaje
             frm.lblMensaje.Text = "¿Desea Grabar esta Actualización de Precios?"
             frm.ShowDialog()
             frm.cmdNo.Focus()
@@ -645,6 +645,7 @@ Partial Public Class ActualizarPrecioVentaNuevo
             Else
                 Me.cmdGrabar.Focus()
             End If
+            End Using
 
         Else
             Mensaje("La cantidad de Productos a Actualizar de EMPRESA NORTE no coincide con EMPRESA SUR.. Favor verifique.!!")
