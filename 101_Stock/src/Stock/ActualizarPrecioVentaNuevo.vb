@@ -517,7 +517,7 @@ Partial Public Class ActualizarPrecioVentaNuevo
                     End If
                 Next
             End If
-            If CC > 0 Then
+            If Detalle1.EndsWith(", ") Then
                 Label38.Text = Detalle1
                 TextBox24.Text = Detalle1
             End If
