@@ -230,7 +230,7 @@ Partial Public Class ActualizarStockMinimo
         ' Arrow keys walk TextBox1, Fecha1, TextBox3 and then cmdVerificar, the reverse way on Up.
         Select Case e.KeyCode
             Case Keys.Up
-                Me.TextBox1.Focus()
+                Me.Fecha1.Focus()
             Case Keys.Down
                 Me.cmdVerificar.Focus()
         End Select
