@@ -55,9 +55,9 @@ Partial Public Class AgregarEmpresa
             Dim fileName As String = System.IO.Path.GetFileName(selectedImagePath)
             Dim imageSelected As Image = Image.FromFile(selectedImagePath)
 
-            ' Logo is set only here. limpiar clears text boxes but not mode.Logo, so the last
-            ' picked image still counts as chosen after clearing.
+            ' Logo is set only here. limpiar clears mode.Logo along with the text boxes.
             mode.Logo = ImageToByteArray(imageSelected)
+            imageSelected.Dispose()
 
             txtnombrelogo.Text = fileName
 
@@ -277,6 +277,7 @@ Partial Public Class AgregarEmpresa
         txtruc.Text = ""
         txtenlace.Text = ""
         txtnombrelogo.Text = ""
+        mode.Logo = Nothing
     End Sub
     Private Sub cmdagregarempresagot(sender As Object, e As EventArgs) Handles btnagregarempresa.GotFocus
     End Sub
@@ -339,7 +340,7 @@ Partial Public Class AgregarEmpresa
             ' Fields are compared only with "", so whitespace-only input passes. A logo must have
             ' been picked, with at least one byte.
             If (mode.Desempresa <> "" AndAlso mode.Ruc <> "" AndAlso mode.Enlace <> "" AndAlso mode.Numempresa <> "" AndAlso mode.Logo IsNot Nothing AndAlso mode.Logo.Length <> 0) Then
-                Dim httpClient As New System.Net.Http.HttpClient()
+                Using httpClient As New System.Net.Http.HttpClient()
                 ' 360 seconds, i.e. six minutes before the call gives up.
                 httpClient.Timeout = TimeSpan.FromSeconds(360)
                 Dim cancellationToken As CancellationToken = cts.Token
@@ -357,9 +358,9 @@ Partial Public Class AgregarEmpresa
 
                 Dim awaiterAddEmpresaResult As Empresa = Await client.InsertarEmpresaAsync(modeTx, cancellationToken)
                 MsgBox("Se insertó la empresa")
-                ' This method runs off the UI thread via Task.Run, so clearing the controls is
-                ' queued onto the form's thread.
+                ' Clearing the controls is queued onto the form's thread.
                 Me.BeginInvoke(Sub() limpiar())
+                End Using
 
             Else
 
@@ -374,11 +375,14 @@ Partial Public Class AgregarEmpresa
 
         End Try
     End Function
-    Private Sub btnagregarempresa_Click(sender As Object, e As EventArgs) Handles btnagregarempresa.Click
-        ' The click returns at once. Each click starts its own insert on a thread-pool thread.
-        Task.Run(Async Sub()
-                     agregarEmpresaAsync()
-                 End Sub)
+    Private Async Sub btnagregarempresa_Click(sender As Object, e As EventArgs) Handles btnagregarempresa.Click
+        ' The button stays disabled until the insert started by this click finishes.
+        btnagregarempresa.Enabled = False
+        Try
+            Await agregarEmpresaAsync()
+        Finally
+            btnagregarempresa.Enabled = True
+        End Try
     End Sub
 
 End Class
