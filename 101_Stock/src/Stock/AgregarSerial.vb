@@ -13,13 +13,14 @@ Partial Public Class AgregarSerial
     Private colorFocus As Color = Color.FromArgb(192, 255, 192)
     Private Sub AgregarSerial_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Runs synchronously, so the form appears only after the query finishes or fails.
-        dgseriales.DataSource = cargarDataGrid()
+        Dim dsSeriales As DataSet = cargarDataGrid()
+        If dsSeriales.Tables.Count > 0 Then dgseriales.DataSource = dsSeriales.Tables(0)
         btnnuevo.Focus()
         ' One HttpClient is kept for the form's lifetime and shared by every API instance created
         ' on insert.
         httpclient = New HttpClient()
         token = New CancellationToken()
-        ' One request object serves every insert; each insert overwrites all five fields before
+        ' Each insert replaces this with a new request object and fills all five fields before
         ' sending.
         modelo = New AddSerialRequest()
     End Sub
@@ -47,13 +48,15 @@ Partial Public Class AgregarSerial
         Try
             Dim abd As New BD.ABD
             Dim query As String = "SELECT * FROM SERIAL"
-            Dim conexion As New SqlClient.SqlConnection
-            conexion = abd.Abrir
-            Dim comando As New SqlClient.SqlCommand(query, conexion)
-            ' 600 seconds, so a slow query can hold the form's load for up to ten minutes.
-            comando.CommandTimeout = 600
-            Dim da As New SqlClient.SqlDataAdapter(comando)
-            da.Fill(dt_result)
+            Using conexion As SqlClient.SqlConnection = abd.Abrir
+                Using comando As New SqlClient.SqlCommand(query, conexion)
+                    ' 600 seconds, so a slow query can hold the form's load for up to ten minutes.
+                    comando.CommandTimeout = 600
+                    Using da As New SqlClient.SqlDataAdapter(comando)
+                        da.Fill(dt_result)
+                    End Using
+                End Using
+            End Using
             Return dt_result
         Catch ex As Exception
             ' On any database error the grid gets an empty DataSet and no message is shown.
@@ -170,6 +173,7 @@ Partial Public Class AgregarSerial
 
     Public Async Sub insertarSerialAsync()
         Try
+            modelo = New AddSerialRequest()
             modelo.Numserial = txtnumeroserial.Text
             modelo.Ip = txtnumeroip.Text
             ' CInt throws on empty or non-numeric company text such as "" or "12a"; the Catch then
@@ -192,9 +196,9 @@ Partial Public Class AgregarSerial
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnagregarserial.Click
         Try
-            ' This Try only covers starting the task. Failures during the insert are reported by
+            ' This Try only covers starting the insert. Failures during the insert are reported by
             ' insertarSerialAsync's own Catch.
-            Task.Run(Async Sub() insertarSerialAsync())
+            insertarSerialAsync()
         Catch ex As Exception
             MsgBox("Error al ejecutar el hilo")
         End Try
