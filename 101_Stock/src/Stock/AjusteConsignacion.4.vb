@@ -194,6 +194,8 @@ Partial Public Class AjusteConsignacion
             reporte.PrintOptions.PrinterName = nomImpresora
             ' This prints one copy, not collated, and start and end page 0 print every page.
             reporte.PrintToPrinter(1, False, 0, 0)
+            reporte.Close()
+            reporte.Dispose()
         End If
     End Sub
 
@@ -239,6 +241,8 @@ Partial Public Class AjusteConsignacion
             reporte.SetDataSource(informe.ImpAjuste(Val(TextBox1.Text), Candecimales))
             reporte.PrintOptions.PrinterName = nomImpresora
             reporte.PrintToPrinter(1, False, 0, 0)
+            reporte.Close()
+            reporte.Dispose()
         End If
     End Sub
 
@@ -299,9 +303,13 @@ Partial Public Class AjusteConsignacion
             TxtMoneda1.TextoSQL(TxtMoneda1.Text)
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
         Catch
+            TxtMoneda1.DataBindings.Clear()
+            TxtMoneda2.DataBindings.Clear()
+            TxtMoneda1.Text = "0"
+            TxtMoneda2.Text = "0"
         Finally
-            ' Any error above is swallowed. This warning runs either way, but it only fires when a
-            ' rate reads "0".
+            ' Any error above sets both rates to "0". This warning runs either way, but it only
+            ' fires when a rate reads "0".
             If TxtMoneda1.Text = "0" Or TxtMoneda2.Text = "0" Then
                 Mensaje("No existe una cotización cargada para la fecha " & Fecha1.FechaCadena & " , por favor ingrese una", WinPopup1)
             End If
