@@ -301,6 +301,7 @@ Partial Public Class AjusteConsignacion
 
             If Not TextBox3.Tag = 0 Then
                 nomImpresora = ""
+                Dim fueraDeRango As Boolean = False
 
                 Try
                     'VERIFICO EL TIPO DE COMPROBANTE QUE SE VA A USAR, SI NO TIENE ASIGNADO
@@ -323,6 +324,7 @@ Partial Public Class AjusteConsignacion
                         'cargo el último número en el rango primario asignado a la maquina
                         If Val(Textbox4.Text) > funcion.Validar_Tabla("RANGO2", "DETPC", "CODSUCURSAL = " & codSucursalPertenece & " AND CODCOMPROBANTE = " & TextBox3.Tag & " AND IP", IpMaquina, EmpCodigo) Then
                             Mensaje("Ha llegado al límite de su rango.", Nothing)
+                            fueraDeRango = True
                             Textbox4.Text = ""
                             Exit Sub
                         End If
@@ -335,7 +337,8 @@ Partial Public Class AjusteConsignacion
                     Label20.Text = ""
                     Textbox4.Text = ""
                 Finally
-                    If Textbox4.Text = "" Then
+                    If fueraDeRango Then
+                    ElseIf Textbox4.Text = "" Then
                         Mensaje("Este comprobante no tiene un rango de número asignado", WinPopup1)
                     Else
                         If nomImpresora = "" Or nomImpresora = "0" Then
