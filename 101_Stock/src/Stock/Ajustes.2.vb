@@ -76,13 +76,11 @@ Partial Public Class Ajustes
                     End If
                 End If
                 If miNodo.Attributes.GetNamedItem("key").Value = "AjustesColor1" Then
-                    ' FromName does not fail on an unknown name; it returns a colour with all
-                    ' components zero.
-                    Me.TopLeftColor.Color = System.Drawing.Color.FromName(miNodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(miNodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
                 If miNodo.Attributes.GetNamedItem("key").Value = "AjustesColor2" Then
-                    Me.BottomRightColor.Color = System.Drawing.Color.FromName(miNodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(miNodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
