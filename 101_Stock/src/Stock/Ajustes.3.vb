@@ -342,6 +342,13 @@ Partial Public Class Ajustes
         TxtMoneda2.DataBindings.Add(New System.Windows.Forms.Binding("Text", dsMoverAjustes, "Table.COTIZACION2"))
 
         TextBox13.DataBindings.Add(New System.Windows.Forms.Binding("Text", dsMoverAjustes, "Table.TIPOAJUSTE"))
+        If TextBox13.Text = 1 Then
+            RadioButton1.Checked = True
+            RadioButton2.Checked = False
+        Else
+            RadioButton1.Checked = False
+            RadioButton2.Checked = True
+        End If
 
         TxtMoneda12.DataBindings.Add(New System.Windows.Forms.Binding("Text", dsMoverAjustes, "Table.TOTALCOSTOAJUSTE"))
 
