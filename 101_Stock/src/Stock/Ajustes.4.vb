@@ -493,12 +493,14 @@ Partial Public Class Ajustes
                         TextBox4.Text = numero
                     End While
                 Catch
+                    TextBox4.Text = ""
                 Finally
                     ' The reader is closed even when reading fails. Errors from the lookup are
                     ' swallowed, and the empty-number check below handles them.
                     dr.Close()
                 End Try
             Catch
+                TextBox4.Text = ""
             End Try
             ' No number means this type has no range, or the lookup failed. The type is cleared,
             ' with its Tag set to 0, so the document cannot go on with it.
