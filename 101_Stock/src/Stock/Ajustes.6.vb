@@ -71,13 +71,18 @@ Partial Public Class Ajustes
         rutaInf &= "\" & archInforme & ".rpt"
 
         Rpt = New impAjuste
-        DsEntity &= "\DsBalance.xsd"
-        ' Report fields are passed in a fixed order, so adding or reordering a control here means
-        ' changing the call to match.
-        Rpt.SetDataSource(itemsBalance.infAjusteImpDirecta(DsEntity, EmpCodigo, EmpDescripcion, SucCodigo, SucDescripcion, TextBox3.Text, TextBox4.Text, CLng(TextBox6.Tag), canDecimales, detAjustes, Label1.Text, TextBox5.Text, Label20.Text, TextBox6.Text, TextBox8.Text, Label29.Text))
-        Rpt.PrintOptions.PrinterName = nomImpresora
-        ' Prints one copy, uncollated; pages 0 to 0 means all pages.
-        Rpt.PrintToPrinter(1, False, 0, 0)
+        Try
+            DsEntity &= "\DsBalance.xsd"
+            ' Report fields are passed in a fixed order, so adding or reordering a control here means
+            ' changing the call to match.
+            Rpt.SetDataSource(itemsBalance.infAjusteImpDirecta(DsEntity, EmpCodigo, EmpDescripcion, SucCodigo, SucDescripcion, TextBox3.Text, TextBox4.Text, CLng(TextBox6.Tag), canDecimales, detAjustes, Label1.Text, TextBox5.Text, Label20.Text, TextBox6.Text, TextBox8.Text, Label29.Text))
+            Rpt.PrintOptions.PrinterName = nomImpresora
+            ' Prints one copy, uncollated; pages 0 to 0 means all pages.
+            Rpt.PrintToPrinter(1, False, 0, 0)
+        Finally
+            Rpt.Close()
+            Rpt.Dispose()
+        End Try
         detAjustes.DefaultView.Sort = "Lin"
     End Sub
     Private Sub TextBox8_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox8.KeyDown
