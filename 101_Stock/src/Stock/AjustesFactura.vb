@@ -10,6 +10,7 @@ Partial Public Class AjustesFactura
     Dim codigobarra As String
     Dim desproducto As String
     Dim generar As Boolean = False
+    Dim cargandoDetalle As Boolean = False
     Dim cantidadVenta As String
 
     Dim newrow1 As DataRow
@@ -136,6 +137,7 @@ Partial Public Class AjustesFactura
         Try
             If dtDetalle.Rows.Count > 0 Then
                 detAju.Rows.Clear()
+                cargandoDetalle = True
                 For nline As Integer = 0 To dtDetalle.Rows.Count - 1
 
                     codventa = dtDetalle.Rows(nline)("CODVENTA")
@@ -163,7 +165,7 @@ Partial Public Class AjustesFactura
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-
+            cargandoDetalle = False
         End Try
     End Sub
 
@@ -341,10 +343,10 @@ Partial Public Class AjustesFactura
                 men = Nothing
                 Mensaje(men2, men)
             End If
-            mens.Dispose()
             TextBox3.Focus()
 
         End If
+        mens.Dispose()
     End Sub
 
     Public Sub CargarDetalle()
@@ -450,7 +452,7 @@ Partial Public Class AjustesFactura
         End If
 
         If TextBox4.Text <> "" Then
-            TextBox4.Tag = funcion.Validar_Tabla("CODVENTA", "VENTAS", "NUMVENTA", TextBox4.Text, EmpCodigo)
+            TextBox4.Tag = funcion.Validar_Tabla("CODVENTA", "VENTAS", "CODCOMPROBANTE = " & Val(TextBox3.Tag) & " AND NUMVENTA", TextBox4.Text, EmpCodigo)
             TextBox1.Tag = funcion.Validar_Tabla("CODCLIENTE", "VENTAS", "CODVENTA", Val(TextBox4.Tag), EmpCodigo)
             TextBox1.Text = funcion.Descripcion_Tabla("NUMCLIENTE", "CLIENTES", "CODCLIENTE", Val(TextBox1.Tag), EmpCodigo)
             Label4.Text = funcion.Descripcion_Tabla("LTRIM(RTRIM(APELLIDO)+' '+RTRIM(NOMBRE))", "CLIENTES", "CODCLIENTE", Val(TextBox1.Tag), EmpCodigo)
@@ -491,11 +493,14 @@ Partial Public Class AjustesFactura
 
     Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
         Dim i As Integer
+        If cargandoDetalle Then Exit Sub
         For i = 0 To CheckedListBox1.Items.Count - 1
             CheckedListBox1.SetItemChecked(i, CheckBox1.Checked)
         Next
         If CheckedListBox1.CheckedIndices.Count < CheckedListBox1.Items.Count Then
+            cargandoDetalle = True
             CheckBox1.Checked = False
+            cargandoDetalle = False
         End If
 
     End Sub
