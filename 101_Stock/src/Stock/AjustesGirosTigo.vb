@@ -384,6 +384,18 @@ Partial Public Class AjustesGirosTigo
     End Sub
 
     Function Validaciones() As Boolean
+        If TextBox1.Text.Trim.Length = 0 Then
+            Mensaje("Ingrese Código de sucursal...")
+            TextBox1.Focus()
+            Return False
+        End If
+
+        If TextBox2.Text.Trim.Length = 0 Then
+            Mensaje("Ingrese el depósito destino...")
+            TextBox2.Focus()
+            Return False
+        End If
+
         If TextBox4.Text = "" Then
             Mensaje("Ingrese el tipo de comprobante...")
             TextBox4.Focus()
@@ -511,6 +523,9 @@ Partial Public Class AjustesGirosTigo
         Catch ex As Exception
             Throw New Exception(Err.Description)
         Finally
+            If Not dr Is Nothing AndAlso Not dr.IsClosed Then
+                dr.Close()
+            End If
 
             If Cont = 0 Then
                 Mensaje("No se han generado las transferencias")
@@ -607,21 +622,25 @@ Partial Public Class AjustesGirosTigo
 
 
                 If SentTransferencias.Eliminar(CodTransferencia, detTransferencias, codSucursTranf, TextBox2.Tag, UsuCodigo, EmpCodigo, "", "", TextBox4.Tag, 0, Fecha1.FechaCadena, numTransferencia, totalItem) Then
-                    Mensaje("Registros eliminados correctamente")
-                    Limpiar()
+                    Cont = Cont + 1
                 Else
                     Mensaje("Las transferencias no se han eliminado")
                 End If
 
-
-                Cont = Cont + 1
-
             End While
 
             dr.Close()
+
+            If Cont > 0 Then
+                Mensaje("Registros eliminados correctamente")
+                Limpiar()
+            End If
         Catch ex As Exception
             Throw New Exception(Err.Description)
         Finally
+            If Not dr Is Nothing AndAlso Not dr.IsClosed Then
+                dr.Close()
+            End If
             If Cont = 0 Then
                 Mensaje("No se han eliminado las transferencias")
                 Label7.Text = ""
