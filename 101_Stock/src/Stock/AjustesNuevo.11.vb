@@ -78,7 +78,7 @@ Partial Public Class AjustesNuevo
                             If Text <> "0" Then
                                 Mensaje("El número de TPY " & Text & " ya existe en su stock", Nothing)
                                 If funcion.Validar_Tabla("NUMPTY", "TPYSTOCK", "NUMPTY = '" & x - 1 & "' AND ESTADO = 0 AND CODPRODUCTO = " & Me.TextBox9.Tag & " ----", "", EmpCodigo) = "0" Then
-                                    Me.TextBox20.Text = x - 1
+                                    Me.TextBox20.Text = (x - 1).ToString.PadLeft(Me.TextBox5.Text.Trim.Length, "0"c)
                                     Exit Sub
                                 Else
                                     Me.TextBox20.Text = ""
