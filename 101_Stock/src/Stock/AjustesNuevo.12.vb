@@ -390,11 +390,12 @@ Namespace Stock
                 Dim fecSis As Date
                 Dim NF As Integer
 
+                If Fecha2.Text = "" Then Exit Sub
                 fec = If(Fecha2.Text = "", CDate(""), CDate(Fecha2.Text))
                 fecAct = Fecha1.Text
-                fecSis = Date.Now
-                ' NF is positive before expiry, 0 on the day and negative after it. fecSis carries
-                ' the time of day, while fec is at midnight.
+                fecSis = Date.Today
+                ' NF is positive before expiry, 0 on the day and negative after it. Both fecSis
+                ' and fec are at midnight.
                 NF = DateDiff(DateInterval.Day, fecSis, fec)
                 Dim Noti As String
                 If NF > 1 Then
@@ -410,7 +411,7 @@ Namespace Stock
                     Mensaje(Noti, WinPopup1)
                 End If
                 If NF < 0 Then
-                    Noti = "Pasarón " & NF & " días del vencimiento"
+                    Noti = "Pasarón " & (-NF) & " días del vencimiento"
                     Mensaje(Noti, WinPopup1)
                 End If
             End If
@@ -581,6 +582,7 @@ Namespace Stock
             If Fecha3.ReadOnly = False And Fecha3.Text = "  /  /    " Or Fecha3.ReadOnly = False And Fecha3.TextLength <> 10 Then
                 Mensaje("Debe cargar una Fecha de Vencimiento!!", WinPopup1)
                 Fecha3.Focus()
+                Exit Sub
             ElseIf Fecha3.ReadOnly = True Then
                 Fecha3.Text = ""
             End If
@@ -603,7 +605,7 @@ Namespace Stock
 
                     ' The dates match only when a stock row with quantity > 0 exists for that
                     ' exact expiry at this branch.
-                    If CDate(Fecha3.Text.Trim) <> CDate(fechavcto) Then
+                    If String.IsNullOrEmpty(fechavcto) OrElse CDate(Fecha3.Text.Trim) <> CDate(fechavcto) Then
                         Mensaje("El Producto con la Fecha de vencimiento cargado no tiene Stock en esta Sucursal!", WinPopup1)
                     Else
                         CargarLote()
@@ -684,6 +686,7 @@ Namespace Stock
                             Linea = (detAjustes.Rows(iw)("Lin"))
                             If detDsn.DefaultView.Count = 0 Then
                                 Call EliminarDetalleSinSerie()
+                                detDsn.DefaultView.RowFilter = ""
                                 aux22 = 0
                                 If detAjustes.Rows.Count = 0 Then
                                     aux22 = 1
@@ -726,6 +729,7 @@ Namespace Stock
                 Return True
 
             End If
+            Archivos.Dispose()
             Return False
         End Function
 
