@@ -548,11 +548,12 @@ Partial Public Class AjustesNuevo
     End Sub
 
     ''' <summary>
-    ''' EstadoDetalle is not reset here, so a line loaded by CargarLinea is still the one
-    ''' MakeDataSet will overwrite.
+    ''' EstadoDetalle is reset here, so the next MakeDataSet appends a new line instead of
+    ''' overwriting one loaded by CargarLinea.
     ''' </summary>
     Public Sub agregarNuevoDetalle()
         Me.limpiarDetalle()
+        Me.EstadoDetalle = 0
         Me.TextBox9.Focus()
     End Sub
 
