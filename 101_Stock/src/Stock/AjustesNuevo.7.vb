@@ -27,9 +27,9 @@ Partial Public Class AjustesNuevo
         TextBox6.DataBindings.Add(New Binding("Tag", dtDescripcion, "CODMONEDA"))
         TextBox41.DataBindings.Add(New Binding("Tag", dtDescripcion, "CODUSUARIO"))
         Dim NIVELCUENTA As String = funcion.Descripcion_Tabla("NIVELCUENTA", "USUARIO", "CODUSUARIO", TextBox41.Tag, EmpCodigo)
-        If UsuNivel = 1 Then
+        If Val(NIVELCUENTA) = 1 Then
             NIVELCUENTA = "Administrador"
-        ElseIf UsuNivel = 2 Then
+        ElseIf Val(NIVELCUENTA) = 2 Then
             NIVELCUENTA = "Supervisor"
         Else
             NIVELCUENTA = "Operador"
