@@ -232,6 +232,12 @@ Partial Public Class AjustesNuevo
                 TxtMoneda18.TextoSQL(TxtMoneda18.Text)
                 TxtMoneda19.TextoSQL(TxtMoneda19.Text)
                 If TextBox10.Tag <> TextBox6.Tag Then
+                    If Not IsNumeric(TxtMoneda15.Text) OrElse Not IsNumeric(TxtMoneda1.Text) OrElse CDec(TxtMoneda1.Text) = 0 Then
+                        Principal.Mensaje("No existe una cotización cargada para la fecha " & Fecha1.FechaCadena & " , por favor ingrese una", WinPopup1)
+                        limpiarDetalle()
+                        TextBox9.Focus()
+                        Exit Sub
+                    End If
                     costo = TxtMoneda18.Text
                     cotiproducto = TxtMoneda15.Text
                     cotizacion = TxtMoneda1.Text
