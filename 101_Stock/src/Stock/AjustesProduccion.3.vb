@@ -119,7 +119,7 @@ Partial Public Class AjustesProduccion
                 codPollito = funcion.Validar_Tabla("CODPRODUCCION", "PRODUCCIONPOLLO", "CODSUCLOTE IS NULL AND CODSUCURSAL", Val(TextBox2.Tag), EmpCodigo)
             End If
 
-            minFech = funcion.Descripcion_Tabla("CONVERT (VARCHAR(20),MIN(FECHA), 103)", "PRODUCCIONPOLLODETALLE", "CODPRODUCCION = " & codPollito & " AND (CODCOMPRA IS NOT NULL OR CODTRANSFERENCIA IS NOT NULL) AND CODPRODUCTO = " & CODPOLLITO & " ---", CODPOLLITO, EmpCodigo)
+            minFech = funcion.Descripcion_Tabla("CONVERT (VARCHAR(20),isnull(MIN(FECHA),'01/01/1999'), 103)", "PRODUCCIONPOLLODETALLE", "CODPRODUCCION = " & codPollito & " AND (CODCOMPRA IS NOT NULL OR CODTRANSFERENCIA IS NOT NULL) AND CODPRODUCTO = " & CODPOLLITO & " ---", CODPOLLITO, EmpCodigo)
 
             ' minFech is set from CONVERT style 103 text (dd/mm/yyyy), which is turned into a Date
             ' using the current culture. A movement dated before the production's first purchase
