@@ -264,7 +264,7 @@ Partial Public Class AnalisisPresupuesto
 
     Public Sub DeshabilitarBotones()
 
-        cmdBuscaCod.Visible = True
+        cmdBuscaCod.Visible = False
     End Sub
 
     Private Sub AnalisisPresupuesto_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -287,7 +287,7 @@ Partial Public Class AnalisisPresupuesto
             TextBox3.Tag = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, EmpCodigo, True)
             Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, EmpCodigo, True)
         Else
-            Mensaje("No existe el tipo de comprobante " & TextBox3.Text & " previsto para este movimiento!!")
+            Mensaje("No existe el tipo de comprobante PRE previsto para este movimiento!!")
             TextBox3.Tag = 0
             TextBox3.Text = ""
             TextBox3.Focus()
