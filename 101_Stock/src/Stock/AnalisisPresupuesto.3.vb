@@ -259,9 +259,9 @@ Namespace stock
 
                     cos2 = ConsultaCostoUltimo(CDec(dr("CostoUltimo")), CDec(dr("CODMONEDAPRESU")))
 
-                    ' cos3 is built from costopp as read, not from the converted cos1, so it skips
-                    ' the currency rate applied above.
-                    cos3 = costopp * cantidad
+                    ' cos3 is built from the converted cos1, so it uses the currency rate applied
+                    ' above.
+                    cos3 = cos1 * cantidad
 
                     ' The cost from CostoPP, converted and rounded, is compared with cos2. Each
                     ' line where they differ adds one to contadorCosto. banVar is "SI+" when the
@@ -299,9 +299,12 @@ Namespace stock
                     TxtMoneda16.TextoSQL(TxtMoneda16.Text)
 
                     ' The margin is a percentage of the net value; for example, (120 - 80) * 100 /
-                    ' 120 = 33.33, shown with 2 decimals. The line must have a nonzero net value
-                    ' for this division.
-                    TxtMoneda17.TextoSQL((((valorneto - cos3) * 100) / valorneto))
+                    ' 120 = 33.33, shown with 2 decimals. A line with zero net value shows 0.
+                    If valorneto <> 0 Then
+                        TxtMoneda17.TextoSQL((((valorneto - cos3) * 100) / valorneto))
+                    Else
+                        TxtMoneda17.TextoSQL(0)
+                    End If
 
                     TextBox7.Tag = dr("codmoneda")
 
@@ -309,7 +312,9 @@ Namespace stock
 
                     ' The line fields are cleared after each row is added, so values from one line
                     ' do not carry into the next.
+                    Dim contadorTmp = contadorCosto
                     limpiar_auxiliar()
+                    contadorCosto = contadorTmp
 
                 Loop
 
