@@ -163,12 +163,14 @@ Partial Public Class AnalisisPresupuesto
         sentCodBuscar.Dispose()
         'FIN DEL SI EXISTE_______________________________________________________________________________
 
+        If Resultado.CodBuscar = "nothing" Or Resultado.CodBuscar = "" Then
         Buscar_Tabla_Ultimo("PRESUPUESTOVENTAS", "CONVERT(VARCHAR(10), FECHAPRESUPUESTO, 103)", "CODPRESUPUESTO", "CAST(NUMPRESUPUESTO AS VARCHAR(18))", "Buscar Codigo de Presupuesto", "ESTADO = 1 AND CODEMPRESA = ", "", "", "", "", "", "", "", "", "", "", "", "")
-        ' A second lookup runs after the dialog. Only a key other than "0" replaces TextBox1 and
-        ' rebinds the form.
+        ' A second lookup runs after the dialog only when it loaded no quote (cancelled or code not
+        ' found). Only a key other than "0" replaces TextBox1 and rebinds the form.
         If Campo_clave_tablas <> "0" Then
             TextBox1.Text = Campo_clave_tablas
             AsignarDataBindsBuscar(CLng(Campo_clave_tablas))
+        End If
         End If
 
     End Sub
@@ -216,7 +218,7 @@ Partial Public Class AnalisisPresupuesto
             ' CODSUCURSAL, then the key itself is discarded.
             If Asc = 42 Then
                 Asc = 0
-                buscar_tabla("SUCURSAL", "CODSUCURSAL", "NUMSUCURSAL", "DESSUCURSAL")
+                buscar_tabla("SUCURSAL", "DESSUCURSAL", "CODSUCURSAL", "NUMSUCURSAL")
                 TextBox17.Text = sentFuncion.Descripcion_Tabla("NUMSUCURSAL", "SUCURSAL", "CODSUCURSAL", Campo_clave_tablas, Principal.EmpCodigo, True)
                 Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", Campo_clave_tablas, Principal.EmpCodigo, True)
             End If
@@ -387,6 +389,7 @@ Partial Public Class AnalisisPresupuesto
 
                 End If
             End If
+            FSeguridad.Dispose()
         End If
     End Sub
 
@@ -411,6 +414,7 @@ Partial Public Class AnalisisPresupuesto
 
                 End If
             End If
+            FSeguridad.Dispose()
         End If
     End Sub
 
