@@ -464,7 +464,11 @@ Partial Public Class AnalisisVentas
         TxtMoneda1.Text = utilidad
         TxtMoneda1.TextoSQL(TxtMoneda1.Text)
 
-        TxtMoneda3.Text = sentFuncion.Ajuste((utilidad * 100 / ((TotalGravada + TotalExenta) - TotalDescuento)), 2)
+        If ((TotalGravada + TotalExenta) - TotalDescuento) <> 0 Then
+            TxtMoneda3.Text = sentFuncion.Ajuste((utilidad * 100 / ((TotalGravada + TotalExenta) - TotalDescuento)), 2)
+        Else
+            TxtMoneda3.Text = 0
+        End If
         TxtMoneda3.TextoSQL(TxtMoneda3.Text)
 
 
@@ -1147,19 +1151,19 @@ Partial Public Class AnalisisVentas
 
         Campo_clave_tablas = 0
 
-        CodigoBus = "CODPRESUPUESTO"
+        CodigoBus = "CODVENTA"
 
 
-        DescripcionBus = "(RTRIM(NUMPRESUPUESTO) + ' - ' + CASE ESTADO WHEN 1 THEN 'PENDIENTE' END)"
+        DescripcionBus = "(RTRIM(NUMVENTA) + ' - ' + CASE MODALIDADPAGO WHEN 0 THEN 'CONTADO' WHEN 1 THEN 'CREDITO' END)"
 
-        NumCodigoBus = "CONVERT(VARCHAR(10), FECHAPRESUPUESTO, 103)"
-        NombretablaBus = "PRESUPUESTOVENTAS"
+        NumCodigoBus = "CONVERT(VARCHAR(10), FECHAVENTA, 103)"
+        NombretablaBus = "VENTAS"
 
 
         With frmbuscarcod
-            .sentencia_where = "ESTADO = 1 AND CODEMPRESA = "
+            .sentencia_where = "ESTADO <> 5 AND CODEMPRESA = "
 
-            .Text = "Buscar Presupuestos Pendientes"
+            .Text = "Buscar Ventas"
             .ordenCodigo.Text = "Fecha"
             .ShowDialog()
 
