@@ -227,7 +227,7 @@ Partial Public Class AnularAutofactura
             Call Mensaje("Esta compra no se puede anular porque tiene Nota de Crédito")
             Exit Sub
         End If
-        If funcion.Validar_Tabla("P.CODPRODUCCION", "PRODUCCIONPOLLO P INNER JOIN PRODUCCIONPOLLODETALLE PD ON PD.CODPRODUCCION = P.CODPRODUCCION", "CODCOMPRA", Me.TextBox1.Text, EmpCodigo) > 0 Then
+        If funcion.Validar_Tabla("P.CODPRODUCCION", "PRODUCCIONPOLLO P INNER JOIN PRODUCCIONPOLLODETALLE PD ON PD.CODPRODUCCION = P.CODPRODUCCION", "CODCOMPRA", codCompra, EmpCodigo) > 0 Then
             Call Mensaje("Esta compra no se puede anular porque forma parte de una Producción de Pollos")
             Exit Sub
         End If
@@ -256,8 +256,8 @@ Partial Public Class AnularAutofactura
             End If
 
             sucursal = funcion.Validar_Tabla("CODSUCURSAL", "COMPRAS", "CODCOMPRA", TextBox4.Tag, EmpCodigo)
-            Dim CotizacionVenta As Integer = funcion.Descripcion_Tabla("COTIZACION1", "COMPRAS", "CODCOMPRA", Val(Me.TextBox4.Tag), EmpCodigo)
-            Dim CotizacionCompra As Integer = funcion.Descripcion_Tabla("COTIZACION2", "COMPRAS", "CODCOMPRA", Val(Me.TextBox4.Tag), EmpCodigo)
+            Dim CotizacionVenta As Double = funcion.Descripcion_Tabla("COTIZACION1", "COMPRAS", "CODCOMPRA", Val(Me.TextBox4.Tag), EmpCodigo)
+            Dim CotizacionCompra As Double = funcion.Descripcion_Tabla("COTIZACION2", "COMPRAS", "CODCOMPRA", Val(Me.TextBox4.Tag), EmpCodigo)
             Dim NroTimbrado As Integer = funcion.Descripcion_Tabla("NROTIMBRADO", "COMPRAS", "CODCOMPRA", Val(Me.TextBox4.Tag), EmpCodigo)
             Dim fechaCVisor As String = funcion.Descripcion_Tabla("CONVERT(VARCHAR(10),GETDATE(),103)) AS DESCRIPCION ----", "---LOCO", "---LOCO", 0, 1)
 
@@ -271,6 +271,7 @@ Partial Public Class AnularAutofactura
                     Dim dias As Long = DateDiff("D", fechaCompra, fechaCVisor)
 
                     If dias >= 3 Then
+                        _resultado = False
                         Call enviarconsulta(TextBox4.Text.ToString(), Me.TextBox4.Tag.ToString, CDC, dias)
                         If _resultado = False Then
                             MsgBox("Inconvenientes en la anulacion, no se pudo realizar el proceso" & vbCrLf &
@@ -278,6 +279,7 @@ Partial Public Class AnularAutofactura
                             Exit Sub
 
                         End If
+                        Exit Sub
                     Else
                         FAC_URL = sentFuncion.Descripcion_Tabla("FAC_URL", "VENTASCONFIG",
                                 " CODEMPRESA = " & EmpCodigo & "---AVE MARIA",
@@ -619,7 +621,7 @@ Partial Public Class AnularAutofactura
                         End If
                     End If
 
-                    _resultado = True
+                    _resultado = enviarComprobante
                 End If
 
             End If
