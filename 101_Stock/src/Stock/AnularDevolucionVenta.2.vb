@@ -421,7 +421,10 @@ Public Class AnularDevolucionVenta
                     ModuloCodigo = "Anular DE no Aprobado"
 
                     If funcion.Descripcion_Tabla("ISNULL(UPPER(ESTADOSET_ANULADO),'')", "DEVOLUCIONDE", "CODDEVOLUCION = " & TextBox4.Tag & " ---", TextBox4.Tag, EmpCodigo) <> "APROBADO" Then
-                        If funcion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then Exit Sub
+                        If funcion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
+                            frmMensaje.Dispose()
+                            Exit Sub
+                        End If
 
                         If MsgBox("Este comprobante no se pudo anular o ya se encuentra anulado en la SET" & vbNewLine & "Esta seguro que desea anular este comprobante de igual forma?", MsgBoxStyle.YesNo, "Anulacion Rechazada") = vbYes Then
                             Dim objbd As BD.ABD = New BD.ABD
@@ -430,11 +433,17 @@ Public Class AnularDevolucionVenta
                             Try
                                 sentAuditoria.InsertarMovimiento("Anular DE no Aprobado", SucCodigo, TextBox3.Text, TextBox4.Text, "", "", "", "", Now.ToShortDateString, "ANULACION DE FORZADA SIN ESTADO", TxtMoneda4.TxtMonedaBase, "", 0, 0, 1, UsuCodigo, EmpCodigo, cms)
                             Catch ex As Exception
+                                cn.Close()
+                                cms.Dispose()
+                                frmMensaje.Dispose()
+                                Mensaje("No se pudo registrar la auditoria: " & ex.Message)
+                                Exit Sub
                             End Try
 
                             cn.Close()
                             cms.Dispose()
                         Else
+                            frmMensaje.Dispose()
                             Exit Sub
                         End If
 
@@ -447,6 +456,7 @@ Public Class AnularDevolucionVenta
                 Mensaje("Esta NC ya está anulada")
                 TextBox3.Focus()
                 cmdAnular.Enabled = True
+                frmMensaje.Dispose()
                 Exit Sub
             End If
 
