@@ -298,7 +298,7 @@ Partial Public Class AnularDevolucionVenta
             Dim bodyHTML As String = funcion.GetHTMLBodyCancelacionDE(clienteNombre, cdc, cdc.Substring(11, 13), fechaEmision, receptor, tipoDocumento,
                                                            funcion.Descripcion_Tabla("TIMBRADO", "DEVOLUCION", "CODDEVOLUCION", codigo, EmpCodigo),
                                                            EmpDescripcion)
-            Dim Destinatarios As String = GetCorreos(TextBox1.Tag)
+            Dim Destinatarios As String = GetCorreos(funcion.Validar_Tabla("CODCLIENTE", "DEVOLUCION", "CODDEVOLUCION", codigo, EmpCodigo))
 
             Dim enviar As New Emailer.Correo
             enviar.Destinatario = Destinatarios
@@ -350,6 +350,7 @@ Partial Public Class AnularDevolucionVenta
             Me.TextBox3.Focus()
             Exit Sub
         End If
+        frm.Dispose()
 
         Dim codTipoComprobante As Integer = funcion.Descripcion_Tabla("CODCOMPROBANTE", "DEVOLUCION", "CODDEVOLUCION =" & TextBox4.Tag & " -----", 1, 1)
         Dim esElectronico As Integer = funcion.Descripcion_Tabla("ELECTRONICO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", codTipoComprobante, 1)
