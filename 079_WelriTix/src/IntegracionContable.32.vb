@@ -60,10 +60,10 @@ Partial Public Class IntegracionContable
             & " AND D.CUENTASUELDOAPAGAR IS NOT NULL " _
             & " AND D.CUENTAIPSAPAGAR IS NOT NULL " _
             & " AND (SELECT COUNT(MA.CODCIERRE) FROM MOVIASIENTOMOVI MA WHERE MA.CODCIERRE = PC.CODCIERRE AND MA.CODTIPOMOV  = PC.CODTIPOMOV AND MA.CODEMPLEADO = PC.CODEMPLEADO) = 0 " _
-            & " GROUP BY MONTH(FECHAHASTA) " _
+            & " GROUP BY YEAR(FECHAHASTA), MONTH(FECHAHASTA) " _
             & " ORDER BY FECHAHASTA " _
-            & " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) + 1 FROM MOVIASIENTO) " _
-            & " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) + 1 FROM MOVIASIENTO) " _
+            & " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) + 1 FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " _
+            & " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) + 1 FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " _
             & " SET @CODSISTEMAS = (SELECT MAX(CODSISTEMAS) FROM SISTEMAS WHERE NUMSISTEMAS = '11' AND CODEMPRESA = @EMPRESA) " _
             & " SET @CODMODULO = " & CodModulo & " " _
             & " SET @SUCURSAL = (SELECT CODSUCURSAL FROM SUCURSAL WHERE NUMSUCURSAL = '001' AND CODEMPRESA = @EMPRESA) " _
@@ -90,7 +90,7 @@ Partial Public Class IntegracionContable
             & " INNER JOIN DEPARTAMENTOEMPRESA DR ON ER.CODDEPARTAMENTO = DR.CODDEPARTAMENTO " _
             & " INNER JOIN TIPOMOVIMIENTOSUELDO MSR ON PCR.CODTIPOMOV = MSR.CODTIPOMOV " _
             & " WHERE " _
-            & " MSR.SUMARESTA = 0 AND MONTH(PCR.FECHAHASTA) = @MES " _
+            & " MSR.SUMARESTA = 0 AND MONTH(PCR.FECHAHASTA) = @MES AND YEAR(PCR.FECHAHASTA) = YEAR(@FECHAHASTA) AND PCR.CODEMPRESA = @EMPRESA " _
             & " " & condicionesProvisionSueldo & " " _
             & " AND DR.CUENTASUELDO IS NOT NULL " _
             & " AND DR.CUENTABONIFICACION IS NOT NULL " _
@@ -115,7 +115,7 @@ Partial Public Class IntegracionContable
             & " AND PC.CODTIPOMOV <> (SELECT MOVI17 FROM SUELDOCONFIG WHERE CODEMPRESA = @EMPRESA)/*Pre-Aviso*/ " _
             & " AND PC.CODTIPOMOV <> (SELECT MOVI16 FROM SUELDOCONFIG WHERE CODEMPRESA = @EMPRESA)/*Indemnizacion*/ " _
             & " AND MS.NUMTIPOMOV NOT IN('24','25') /*Aguin. Proporcional, Vacaciones Proporcionales*/ " _
-            & " AND MS.SUMARESTA = 1 AND MONTH(PC.FECHAHASTA) =  @MES " _
+            & " AND MS.SUMARESTA = 1 AND MONTH(PC.FECHAHASTA) =  @MES AND YEAR(PC.FECHAHASTA) = YEAR(@FECHAHASTA) AND PC.CODEMPRESA = @EMPRESA " _
             & " " & condicionesProvision & " " _
             & " AND D.CUENTASUELDO IS NOT NULL " _
             & " AND D.CUENTABONIFICACION IS NOT NULL " _
@@ -136,7 +136,7 @@ Partial Public Class IntegracionContable
             & " INNER JOIN EMPLEADO E ON PC.CODEMPLEADO = E.CODEMPLEADO " _
             & " INNER JOIN DEPARTAMENTOEMPRESA D ON E.CODDEPARTAMENTO = D.CODDEPARTAMENTO " _
             & " WHERE PC.CODTIPOMOV = (SELECT MOVI4 FROM SUELDOCONFIG WHERE CODEMPRESA = @EMPRESA) " _
-            & " AND  MONTH(PC.FECHAHASTA) =  @MES " _
+            & " AND  MONTH(PC.FECHAHASTA) =  @MES AND YEAR(PC.FECHAHASTA) = YEAR(@FECHAHASTA) AND PC.CODEMPRESA = @EMPRESA " _
             & " " & condicionesProvision & " " _
             & " AND D.CUENTASUELDO IS NOT NULL " _
             & " AND D.CUENTABONIFICACION IS NOT NULL " _
@@ -151,7 +151,7 @@ Partial Public Class IntegracionContable
             & " INNER JOIN DEPARTAMENTOEMPRESA D ON E.CODDEPARTAMENTO = D.CODDEPARTAMENTO " _
             & " WHERE (PC.CODTIPOMOV = (SELECT MOVI6 FROM SUELDOCONFIG WHERE CODEMPRESA = @EMPRESA) " _
             & " OR PC.CODTIPOMOV IN (SELECT CODTIPOMOV FROM TIPOMOVIMIENTOSUELDO WHERE NUMTIPOMOV = '24')) " _
-            & " AND  MONTH(PC.FECHAHASTA) =  @MES " _
+            & " AND  MONTH(PC.FECHAHASTA) =  @MES AND YEAR(PC.FECHAHASTA) = YEAR(@FECHAHASTA) AND PC.CODEMPRESA = @EMPRESA " _
             & " " & condicionesProvision & " " _
             & " AND D.CUENTASUELDO IS NOT NULL " _
             & " AND D.CUENTABONIFICACION IS NOT NULL " _
@@ -173,7 +173,7 @@ Partial Public Class IntegracionContable
             & " INNER JOIN DEPARTAMENTOEMPRESA D ON E.CODDEPARTAMENTO = D.CODDEPARTAMENTO " _
             & " WHERE (PC.CODTIPOMOV = (SELECT MOVI5 FROM SUELDOCONFIG WHERE CODEMPRESA = @EMPRESA) " _
             & " OR PC.CODTIPOMOV IN (SELECT CODTIPOMOV FROM TIPOMOVIMIENTOSUELDO WHERE NUMTIPOMOV = '25')) " _
-            & " AND  MONTH(PC.FECHAHASTA) =  @MES " _
+            & " AND  MONTH(PC.FECHAHASTA) =  @MES AND YEAR(PC.FECHAHASTA) = YEAR(@FECHAHASTA) AND PC.CODEMPRESA = @EMPRESA " _
             & " " & condicionesProvision & " " _
             & " AND D.CUENTASUELDO IS NOT NULL " _
             & " AND D.CUENTABONIFICACION IS NOT NULL " _
@@ -194,7 +194,7 @@ Partial Public Class IntegracionContable
             & " INNER JOIN EMPLEADO E ON PC.CODEMPLEADO = E.CODEMPLEADO " _
             & " INNER JOIN DEPARTAMENTOEMPRESA D ON E.CODDEPARTAMENTO = D.CODDEPARTAMENTO " _
             & " WHERE PC.CODTIPOMOV = (SELECT MOVI17 FROM SUELDOCONFIG WHERE CODEMPRESA = @EMPRESA) " _
-            & " AND  MONTH(PC.FECHAHASTA) =  @MES " _
+            & " AND  MONTH(PC.FECHAHASTA) =  @MES AND YEAR(PC.FECHAHASTA) = YEAR(@FECHAHASTA) AND PC.CODEMPRESA = @EMPRESA " _
             & " " & condicionesProvision & " " _
             & " AND D.CUENTASUELDO IS NOT NULL " _
             & " AND D.CUENTABONIFICACION IS NOT NULL " _
@@ -215,7 +215,7 @@ Partial Public Class IntegracionContable
             & " INNER JOIN EMPLEADO E ON PC.CODEMPLEADO = E.CODEMPLEADO " _
             & " INNER JOIN DEPARTAMENTOEMPRESA D ON E.CODDEPARTAMENTO = D.CODDEPARTAMENTO " _
             & " WHERE PC.CODTIPOMOV = (SELECT MOVI16 FROM SUELDOCONFIG WHERE CODEMPRESA = @EMPRESA) " _
-            & " AND  MONTH(PC.FECHAHASTA) =  @MES " _
+            & " AND  MONTH(PC.FECHAHASTA) =  @MES AND YEAR(PC.FECHAHASTA) = YEAR(@FECHAHASTA) AND PC.CODEMPRESA = @EMPRESA " _
             & " " & condicionesProvision & " " _
             & " AND D.CUENTASUELDO IS NOT NULL " _
             & " AND D.CUENTABONIFICACION IS NOT NULL " _
@@ -236,7 +236,7 @@ Partial Public Class IntegracionContable
             & " INNER JOIN EMPLEADO E ON PC.CODEMPLEADO = E.CODEMPLEADO " _
             & " INNER JOIN DEPARTAMENTOEMPRESA D ON E.CODDEPARTAMENTO = D.CODDEPARTAMENTO " _
             & " WHERE PC.CODTIPOMOV = (SELECT MOVI8 FROM SUELDOCONFIG WHERE CODEMPRESA = @EMPRESA) " _
-            & " AND  MONTH(PC.FECHAHASTA) =  @MES " _
+            & " AND  MONTH(PC.FECHAHASTA) =  @MES AND YEAR(PC.FECHAHASTA) = YEAR(@FECHAHASTA) AND PC.CODEMPRESA = @EMPRESA " _
             & " " & condicionesProvision & " " _
             & " AND D.CUENTASUELDO IS NOT NULL " _
             & " AND D.CUENTABONIFICACION IS NOT NULL " _
@@ -259,7 +259,7 @@ Partial Public Class IntegracionContable
             & " INNER JOIN DEPARTAMENTOEMPRESA D ON E.CODDEPARTAMENTO = D.CODDEPARTAMENTO " _
             & " INNER JOIN TIPOMOVIMIENTOSUELDO MS ON PC.CODTIPOMOV = MS.CODTIPOMOV " _
             & " WHERE PC.CODTIPOMOV = (SELECT MOVI7 FROM SUELDOCONFIG WHERE CODEMPRESA = @EMPRESA) " _
-            & " AND  MONTH(PC.FECHAHASTA) =  @MES " _
+            & " AND  MONTH(PC.FECHAHASTA) =  @MES AND YEAR(PC.FECHAHASTA) = YEAR(@FECHAHASTA) AND PC.CODEMPRESA = @EMPRESA " _
             & " " & condicionesProvision & " " _
             & " AND D.CUENTASUELDO IS NOT NULL " _
             & " AND D.CUENTABONIFICACION IS NOT NULL " _
@@ -280,7 +280,7 @@ Partial Public Class IntegracionContable
             & " INNER JOIN EMPLEADO E ON PC.CODEMPLEADO = E.CODEMPLEADO " _
             & " INNER JOIN DEPARTAMENTOEMPRESA D ON E.CODDEPARTAMENTO = D.CODDEPARTAMENTO " _
             & " WHERE PC.CODTIPOMOV = (SELECT MOVI8 FROM SUELDOCONFIG WHERE CODEMPRESA = @EMPRESA) " _
-            & " AND  MONTH(PC.FECHAHASTA) =  @MES " _
+            & " AND  MONTH(PC.FECHAHASTA) =  @MES AND YEAR(PC.FECHAHASTA) = YEAR(@FECHAHASTA) AND PC.CODEMPRESA = @EMPRESA " _
             & " " & condicionesProvision & " " _
             & " AND D.CUENTASUELDO IS NOT NULL " _
             & " AND D.CUENTABONIFICACION IS NOT NULL " _
@@ -323,7 +323,7 @@ Partial Public Class IntegracionContable
             & " FROM PROCESOCIERRE PC " _
             & " INNER JOIN EMPLEADO E ON PC.CODEMPLEADO = E.CODEMPLEADO " _
             & " INNER JOIN DEPARTAMENTOEMPRESA D ON E.CODDEPARTAMENTO = D.CODDEPARTAMENTO " _
-            & " WHERE MONTH(PC.FECHAHASTA) = @MES " _
+            & " WHERE MONTH(PC.FECHAHASTA) = @MES AND YEAR(PC.FECHAHASTA) = YEAR(@FECHAHASTA) AND PC.CODEMPRESA = @EMPRESA " _
             & " " & condicionesProvision & " " _
             & " AND D.CUENTASUELDO IS NOT NULL " _
             & " AND D.CUENTABONIFICACION IS NOT NULL " _
@@ -390,8 +390,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("ProvisionDeSueldo")
-            Catch ex_e As SqlException
-                If Not myTrans.Connection Is Nothing Then
+            Catch ex_e As Exception
+                If Not myTrans Is Nothing AndAlso Not myTrans.Connection Is Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             Finally
