@@ -56,9 +56,9 @@ Partial Public Class IntegracionContable
                     cuentaIva = dr1.Item("CUENTAIVA")
                 End While
             Catch ex As Exception
-
+                Throw
             Finally
-                dr1.Close()
+                If Not (dr1 Is Nothing) Then dr1.Close()
 
             End Try
 
@@ -200,7 +200,7 @@ Partial Public Class IntegracionContable
 
                         End While
                     Catch ex As Exception
-
+                        Throw
                     Finally
                         dr1.Close()
 
@@ -210,20 +210,20 @@ Partial Public Class IntegracionContable
                 vuelta = 0
                 vuelta = vuelta + 1
                 '** Cargamos los detalles 
-                sql = sql + " if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[CONCOMPRASDETALLE]') and OBJECTPROPERTY(id, N'IsUserTable') = 1)" & "  INSERT INTO CONVENTASDETALLE " & _
+                sql = sql + " if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[CONVENTASDETALLE]') and OBJECTPROPERTY(id, N'IsUserTable') = 1)" & "  INSERT INTO CONVENTASDETALLE " & _
                           " ( codconventas, conlinea, codplancuenta,importeexento,importenetogravado, tipomovimiento, comentario) " & _
                           " VALUES ( " & codVentasParcial & ", " & vuelta & ", " & dr.Item("CUENTADEBE") & "," & importeExenta & " , " & importeGravada & " , 0 , '" & comentarioD & "' )" & vbNewLine
 
 
                 If dr.Item("IMPORTEEXENTA") <> 0 Then
                     vuelta = vuelta + 1
-                    sql = sql + " if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[CONCOMPRASDETALLE]') and OBJECTPROPERTY(id, N'IsUserTable') = 1)" & "  INSERT INTO CONVENTASDETALLE " & _
+                    sql = sql + " if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[CONVENTASDETALLE]') and OBJECTPROPERTY(id, N'IsUserTable') = 1)" & "  INSERT INTO CONVENTASDETALLE " & _
                           " ( codConventas, conlinea, codplancuenta,importeexento,importenetogravado, tipomovimiento, comentario) " & _
                           " VALUES ( " & codVentasParcial & ", " & vuelta & ", " & codigoExcento & ", " & importeExenta & " , 0, 1 , '" & comentarioH & "' )" & vbNewLine
                 End If
                 If dr.Item("IMPORTEGRAVADA") <> 0 Then
                     vuelta = vuelta + 1
-                    sql = sql + " if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[CONCOMPRASDETALLE]') and OBJECTPROPERTY(id, N'IsUserTable') = 1)" & "  INSERT INTO CONVENTASDETALLE " & _
+                    sql = sql + " if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[CONVENTASDETALLE]') and OBJECTPROPERTY(id, N'IsUserTable') = 1)" & "  INSERT INTO CONVENTASDETALLE " & _
                           " ( codConventas, conlinea, codplancuenta,importeexento,importenetogravado, tipomovimiento, comentario) " & _
                           " VALUES ( " & codVentasParcial & ", " & vuelta & ", " & codigoGravado & ", 0 , " & importeBaseImponible & " , 1 , '" & comentarioH & "' )" & vbNewLine
                 End If
@@ -231,7 +231,7 @@ Partial Public Class IntegracionContable
 
                     comentarioH = ""
                     vuelta = vuelta + 1
-                    sql = sql + " if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[CONCOMPRASDETALLE]') and OBJECTPROPERTY(id, N'IsUserTable') = 1)" & "  INSERT INTO CONVENTASDETALLE " & _
+                    sql = sql + " if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[CONVENTASDETALLE]') and OBJECTPROPERTY(id, N'IsUserTable') = 1)" & "  INSERT INTO CONVENTASDETALLE " & _
                           " ( codConventas, conlinea, codplancuenta,importeexento,importenetogravado, tipomovimiento, comentario) " & _
                           " VALUES ( " & codVentasParcial & ", " & vuelta & ", " & cuentaIva & ", 0 , " & numComprobante & " , 1 , '" & comentarioH & "' )" & vbNewLine
 
@@ -248,9 +248,11 @@ Partial Public Class IntegracionContable
             Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
         Finally
             ser.Cerrar(cnn)
+            If Not (cnn1 Is Nothing) Then ser.Cerrar(cnn1)
         End Try
 
         '*** INTEGRAR
+        myTrans = Nothing
         Try
             ser = New ABD
             cnn = New SqlConnection
@@ -265,7 +267,7 @@ Partial Public Class IntegracionContable
         Catch ex As Exception
             MsgBox(ex.ToString)
             Try
-                myTrans.Rollback("IntegracionContableClientes")
+                If Not (myTrans Is Nothing) Then myTrans.Rollback("IntegracionContableClientes")
             Catch ex1 As SqlException
                 If Not myTrans.Connection Is Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
