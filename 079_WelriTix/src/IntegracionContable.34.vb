@@ -72,7 +72,7 @@ Partial Public Class IntegracionContable
             " AND C.CODCOMPRA IS NOT NULL " & vbCrLf & _
             " " & CondicionesCompras & " " & vbCrLf & _
             " ORDER BY FECCOMPROBANTE, NUMCOMPROBANTE " & vbCrLf & _
-            " SET @CODCONCOMPRA = (SELECT ISNULL(MAX(CODCONCOMPRA),0) + 1 FROM CONCOMPRAS) " & vbCrLf & _
+            " SET @CODCONCOMPRA = (SELECT ISNULL(MAX(CODCONCOMPRA),0) + 1 FROM CONCOMPRAS WITH (UPDLOCK, HOLDLOCK)) " & vbCrLf & _
             " OPEN CURSORCOMPRA " & vbCrLf & _
             " FETCH NEXT FROM CURSORCOMPRA INTO @CODCOMPRA,@CODCOMPROBANTE,@CODSUCURSAL,@CODMONEDA, " & vbCrLf & _
             " @CODPROVEEDOR,@NUMCOMPRA, @FECHACOMPROBANTE,@MODALIDADPAGO,@IMPORTEEXENTA,@IMPORTEGRAVADA, " & vbCrLf & _
@@ -213,6 +213,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 contador = dr.Item("CONTADOR")
             Catch ex As Exception
+                Throw
             Finally
                 dr.Close()
             End Try
@@ -233,8 +234,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("IntegracionComprasProveedor")
-            Catch ex1 As SqlException
-                If myTrans.Connection IsNot Nothing Then
+            Catch ex1 As Exception
+                If myTrans IsNot Nothing AndAlso myTrans.Connection IsNot Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             Finally
