@@ -273,6 +273,7 @@ Partial Public Class IntegracionContable
                 dr.Read()
                 cant = dr("CONTADOR")
             Catch ex As Exception
+                Throw
             Finally
                 dr.Close()
             End Try
