@@ -102,7 +102,7 @@ Partial Public Class IntegracionContable
                 " BEGIN " & _
                 " SET @CANDECIMALES = @CANDECIMALESIMPORTE " & _
                 " END " & _
-                " SET @CENTROCOSTO =  (SELECT MIN(CODCENTRO) FROM CENTROCOSTO WHERE CODSUCURSAL = @CODSUCURSAL) " & _
+                " SET @CENTROCOSTO =  " & codCentroCosto & " " & _
                 " /*ConVentas*/ " & _
                 " INSERT INTO CONVENTAS(CODCONVENTAS, CODVENTA, NUMVENTA, CODUSUARIO, CODEMPRESA, " & _
                 " CODCOMPROBANTE, CODSUCURSAL, CODMONEDA, CODCLIENTE, CUENTAH, CUENTAD, COMENTARIOD, COMENTARIOH, " & _
