@@ -924,8 +924,8 @@ Partial Public Class IntegracionContable
 
             Try
                 myTrans.Rollback("IntegracionDevolucion")
-            Catch exRollback As SqlException
-                If Not myTrans.Connection Is Nothing Then
+            Catch exRollback As Exception
+                If Not myTrans Is Nothing AndAlso Not myTrans.Connection Is Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             Finally
