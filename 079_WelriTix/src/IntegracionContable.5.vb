@@ -186,8 +186,8 @@ Partial Public Class IntegracionContable
             MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("EliminarPropuestaAsiento")
-            Catch ex1 As SqlException
-                If Not myTrans.Connection Is Nothing Then
+            Catch ex1 As Exception
+                If Not myTrans Is Nothing AndAlso Not myTrans.Connection Is Nothing Then
                     Return "Registros no fueron eliminados!"
                 End If
             End Try
