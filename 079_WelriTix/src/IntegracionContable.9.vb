@@ -23,16 +23,14 @@ Partial Public Class IntegracionContable
               "PRODUCTOS PR " &
               "WHERE CO.CODCOMPRA = COD.CODCOMPRA AND " &
               "COD.CODPRODUCTO = PR.CODPRODUCTO AND " &
-              "COD.IVA = 0 AND CO.CODCOMPRA = MAX(C.CODCOMPRA) AND " &
-              "PR.CUENTAMERCADERIA = MAX(P.CUENTAMERCADERIA) ), 0) AS IMPORTEEXENTA, " &
+              "COD.IVA = 0 AND CO.CODCOMPRA = MAX(C.CODCOMPRA) ), 0) AS IMPORTEEXENTA, " &
               "ISNULL((SELECT SUM(COD.COSTOBRUTO * COD.CANTIDADCOMPRA) " &
               "FROM COMPRAS CO, " &
               "COMPRASDETALLE COD, " &
               "PRODUCTOS PR " &
               "WHERE CO.CODCOMPRA = COD.CODCOMPRA AND " &
               "COD.CODPRODUCTO = PR.CODPRODUCTO AND " &
-              "COD.IVA <> 0 AND CO.CODCOMPRA = MAX(C.CODCOMPRA) AND " &
-              "PR.CUENTAMERCADERIA = MAX(P.CUENTAMERCADERIA) ), 0) AS IMPORTEGRAVADA, " &
+              "COD.IVA <> 0 AND CO.CODCOMPRA = MAX(C.CODCOMPRA) ), 0) AS IMPORTEGRAVADA, " &
               "ISNULL((SELECT SUM(P.IMPMONEDACOMPRA) FROM PAGORETENFACTURA P " &
               "WHERE P.CODCOMPRA = C.CODCOMPRA GROUP BY P.CODCOMPRA), 0) AS IMPORTERETENCION, " &
               "ISNULL((SELECT SUM(((COD.COSTOBRUTO * COD.CANTIDADCOMPRA)  / I.COHEFICIENTE) * COD.IVA / 100) " &
@@ -43,7 +41,7 @@ Partial Public Class IntegracionContable
               "WHERE CO.CODCOMPRA = COD.CODCOMPRA AND " &
               "COD.CODPRODUCTO = PR.CODPRODUCTO AND " &
               "PR.CODIVA = I.CODIVA AND " &
-              "COD.IVA <> 0 AND CO.CODCOMPRA = MAX(C.CODCOMPRA) AND PR.CUENTAMERCADERIA = MAX(P.CUENTAMERCADERIA)), 0) AS IMPORTEIVA, " &
+              "COD.IVA <> 0 AND CO.CODCOMPRA = MAX(C.CODCOMPRA)), 0) AS IMPORTEIVA, " &
               "ISNULL((SELECT SUM((COD.COSTOBRUTO * COD.CANTIDADCOMPRA) / I.COHEFICIENTE) " &
               "FROM COMPRAS CO, COMPRASDETALLE COD, PRODUCTOS PR, IVA I " &
               "WHERE CO.CODCOMPRA = COD.CODCOMPRA AND " &
@@ -158,6 +156,8 @@ Partial Public Class IntegracionContable
 
                 If Not dr("CODTIPOGASTODET") = 0 Then
                     codTipoGastoDet = dr("CODTIPOGASTODET")
+                Else
+                    codTipoGastoDet = 0
                 End If
 
                 If Not dr("CODCENTRO") = 0 Then
@@ -208,8 +208,7 @@ Partial Public Class IntegracionContable
                         "CD.CODPRODUCTO = P.CODPRODUCTO AND " &
                         "CD.IVA <> 0 AND " &
                         "C.CODCOMPRA = " & codCompraAux & " AND " &
-                        "P.CODIVA = I.CODIVA AND " &
-                        "P.CUENTAMERCADERIA = " & dr("CUENTADEBE") & " " &
+                        "P.CODIVA = I.CODIVA " &
                         "GROUP BY C.CODCOMPRA, P.CUENTAMERCADERIA, CD.IVA "
                 Try
 
@@ -235,6 +234,7 @@ Partial Public Class IntegracionContable
 
                 Catch exx As Exception
                     MsgBox(exx.ToString)
+                    Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
 
                 Finally
                     dr1.Close()
@@ -306,6 +306,7 @@ Partial Public Class IntegracionContable
 
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
 
                 Finally
                     dr1.Close()
@@ -320,7 +321,7 @@ Partial Public Class IntegracionContable
                     cuenta = dr("CUENTAHABERCREDITO")
                 End If
                 sql = sql & "INSERT INTO CONCOMPRASDETALLE  ( codConCompra, conlinea, codplancuenta,importeexento,importenetogravado, tipomovimiento, comentario) " &
-                                " VALUES ( " & conCompra & ", " & coNumLinea & ", " & cuenta & ", " & importenetoI & " , " & importeIvaI & " , 1 , '" & Replace(comentarioH, "'", "''") & "' )" & vbCrLf
+                                " VALUES ( " & conCompra & ", " & coNumLinea & ", " & cuenta & ", " & importenetoI.ToString(System.Globalization.CultureInfo.InvariantCulture) & " , " & importeIvaI.ToString(System.Globalization.CultureInfo.InvariantCulture) & " , 1 , '" & Replace(comentarioH, "'", "''") & "' )" & vbCrLf
 
                 conCompra = conCompra + 1
                 loteNuevo = loteNuevo + 1
@@ -352,8 +353,8 @@ Partial Public Class IntegracionContable
         Catch ex As Exception
             Try
                 myTrans.Rollback("IntegracionContableCompras")
-            Catch ex2 As SqlException
-                If Not myTrans.Connection Is Nothing Then
+            Catch ex2 As Exception
+                If Not myTrans Is Nothing AndAlso Not myTrans.Connection Is Nothing Then
                     Return "Ha ocurrido un error al iniciar la integración. Verifique los parametros!"
                 End If
             Finally
