@@ -1179,6 +1179,9 @@ Public Class CompraImportacion
                 poriva = detalles.Rows(i).Item("poriva")
                 poriva = poriva.Replace(".", "")
                 poriva = poriva.Replace(",", ".")
+                costo_promedio = detalles.Rows(i).Item("FactorPromedio")
+                costo_promedio = costo_promedio.Replace(".", "")
+                costo_promedio = costo_promedio.Replace(",", ".")
                 sql = ""
                 sql = "INSERT INTO COMPRASDETALLE(CODPRODUCTO, CODCOMPRA, COSTOBRUTO, COSTOPROMEDIO, CANTIDADCOMPRA, IVA, COSTOUNITARIO, FECGRA) " & _
                         " VALUES (" & LiteralNumerico(detalles.Rows(i).Item("Codproducto")) & ", " & _
