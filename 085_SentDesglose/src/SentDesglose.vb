@@ -330,7 +330,7 @@ Public Class SentDesglose
         cmd.Transaction = myTrans
         Try
             sql = ""
-            sql = "DECLARE @NUMEROCOMPROBANTE INTEGER, @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODENVIO), 0) + 1 FROM ENVIOS) SET @NUMEROCOMPROBANTE = @NUMENVIO" & _
+            sql = "DECLARE @NUMEROCOMPROBANTE INTEGER, @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODENVIO), 0) + 1 FROM ENVIOS WITH (UPDLOCK, HOLDLOCK)) SET @NUMEROCOMPROBANTE = @NUMENVIO" & _
             " INSERT INTO ENVIOS (CODENVIO,CODCHOFER,CODUSUARIO,CODEMPRESA,CODEMPAQUETADOR, FECHAENVIO,CODCOMPROBANTE,NUMENVIO,  FECGRA)" & _
             vbCrLf & "VALUES (@CODIGO," & codchofer & ", " & codUsuario & ", " & vbCrLf & codEmpresa & ", " & codempaquetador & ", '" & fechaenvio & "', " & vbCrLf & codComprobante & ", @NUMEROCOMPROBANTE, GETDATE()) " & vbCrLf & _
             "UPDATE DETPC SET ULTIMO =  @NUMEROCOMPROBANTE " & vbCrLf & "WHERE IP = @IP AND CODEMPRESA = " & codEmpresa & " " & vbCrLf & _
@@ -407,7 +407,7 @@ Public Class SentDesglose
             ' ISNULL makes the first delivery on an empty ENVIOS get code 1. DETPC.ULTIMO is set
             ' to the document number for this terminal IP, company, branch and document type. The
             ' final SELECT returns the new code and number to the caller.
-            sql = "DECLARE @NUMEROCOMPROBANTE INTEGER, @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODENVIO), 0) + 1 FROM ENVIOS) SET @NUMEROCOMPROBANTE = @NUMENVIO" & _
+            sql = "DECLARE @NUMEROCOMPROBANTE INTEGER, @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODENVIO), 0) + 1 FROM ENVIOS WITH (UPDLOCK, HOLDLOCK)) SET @NUMEROCOMPROBANTE = @NUMENVIO" & _
             " INSERT INTO ENVIOS (CODENVIO,CODCHOFER,CODUSUARIO,CODEMPRESA,CODEMPAQUETADOR, FECHAENVIO,CODCOMPROBANTE,NUMENVIO, FECGRA, VUELTO)" & _
             vbCrLf & "VALUES (@CODIGO," & codchofer & ", " & codUsuario & ", " & vbCrLf & codEmpresa & ", " & codempaquetador & ", '" & fechaenvio & "', " & vbCrLf & codComprobante & ", @NUMEROCOMPROBANTE, GETDATE(), @VUELTO) " & vbCrLf & _
             "UPDATE DETPC SET ULTIMO =  @NUMEROCOMPROBANTE " & vbCrLf & "WHERE IP = @IP AND CODEMPRESA = " & codEmpresa & " " & vbCrLf & _
