@@ -53,9 +53,9 @@ Partial Public Class VentasPunto
         ser = New BD.ABD
         cnn = New SqlConnection
         cnn = ser.Abrir
-        ' These keys are read on the connection before the transaction begins. MaximoVenta is the
-        ' CODVENTA for the header, lines and installments, and MaximoCAJIn is the CODINGRESO for
-        ' the receipt and all its payment rows.
+        ' These keys are read here and again inside the transaction below, under locks held until
+        ' it ends. MaximoVenta is the CODVENTA for the header, lines and installments, and
+        ' MaximoCAJIn is the CODINGRESO for the receipt and all its payment rows.
         Dim MaximoVenta As Long = max.MaximoMas1("CODVENTA", "VENTAS", cnn)
         Dim MaximoCAJIn As Long = max.MaximoMas1("CODINGRESO", "CAJAINGRESOS", cnn)
 
@@ -81,6 +81,10 @@ Partial Public Class VentasPunto
         cmd.Transaction = tr
 
         Try
+            cmd.CommandText = "SELECT ISNULL(MAX(CODVENTA),0) + 1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)"
+            MaximoVenta = cmd.ExecuteScalar()
+            cmd.CommandText = "SELECT ISNULL(MAX(CODINGRESO),0) + 1 FROM CAJAINGRESOS WITH (UPDLOCK, HOLDLOCK)"
+            MaximoCAJIn = cmd.ExecuteScalar()
             sql = ""
 
             ' Batch that numbers the invoice: @NUMERO is DETPC.ULTIMO + 1 for this company,
@@ -448,12 +452,12 @@ Partial Public Class VentasPunto
                         dr.Close()
                     End If
 
-                    ' If no card type matches, CodClienteTar keeps the value from the previous
-                    ' card row, or 0 for the first card row.
+                    ' If no card type matches, CodClienteTar is 0.
                     sql = "SELECT CODCLIENTE FROM TIPOTARJETA WHERE CODTARJETA = @CODTARJETA AND CODEMPRESA = " & codEmpresa & " "
 
                     cmd.CommandText = sql
                     cmd.Parameters.AddWithValue("@CODTARJETA", dtTarjeta.Rows(i)("CODTARJETA"))
+                    CodClienteTar = 0
                     dr = cmd.ExecuteReader
                     If dr.HasRows Then
                         dr.Read()
@@ -524,9 +528,9 @@ Partial Public Class VentasPunto
                     ' Each installment is the total divided by cuotas, rounded to whole units. For
                     ' example, 100000 in 3 installments is 33333 each, and the missing 1 is added
                     ' to installment 1 below. 100000 in 6 installments is 16667 each, which is
-                    ' 100002, so the extra 2 is taken from the last installment. Zero cuotas makes
-                    ' Decimal.Divide throw, and the whole sale rolls back.
-                    CreditoimporteCuota = Math.Round(Decimal.Divide(Creditoimporte, nrocuotatarjeta), 0)
+                    ' 100002, so the extra 2 is taken from the last installment. Zero cuotas
+                    ' writes no installments.
+                    If nrocuotatarjeta > 0 Then CreditoimporteCuota = Math.Round(Decimal.Divide(Creditoimporte, nrocuotatarjeta), 0)
 
                     strImporteCuota = CreditoimporteCuota
                     strImporteCuota = strImporteCuota.Replace(".", "")
@@ -548,15 +552,16 @@ Partial Public Class VentasPunto
                         cmd.Parameters.Clear()
 
                         ' Due dates start at the card row's vencimiento and move forward 30 days.
-                        ' When the date is the 1st of a 31-day month they move 31 days instead.
-                        ' For example, 1 January becomes 1 February, but 1 February in a 28-day
-                        ' year becomes 3 March. strVencimiento is a String, so every step is a
-                        ' round trip through current-culture date text.
+                        ' When the date is the 1st of a 31-day month they move 31 days instead,
+                        ' and from the 1st of a shorter month one calendar month. For example,
+                        ' 1 January becomes 1 February and 1 February becomes 1 March.
+                        ' strVencimiento is a String, so every step is a round trip through
+                        ' current-culture date text.
                         If CDate(strVencimiento).Day = 1 Then
                             If Date.DaysInMonth(CDate(strVencimiento).Year, CDate(strVencimiento).Month) = 31 Then
                                 strVencimiento = CDate(strVencimiento).AddDays(31)
                             Else
-                                strVencimiento = CDate(strVencimiento).AddDays(30)
+                                strVencimiento = CDate(strVencimiento).AddMonths(1)
                             End If
 
                         Else
