@@ -96,7 +96,7 @@ Partial Public Class VentasPunto
             ' codes, e.g. '001' + '002' + '0000042', and checks VENTAS for that number, series,
             ' voucher type and stamp. If the number is taken, @NUMORDEN + 1 turns the padded text
             ' into a number, so '0000042' becomes 43, which is padded again to '0000043'. The free
-            ' number becomes NUMVENTA. @NUMERO, the value read before the loop, goes into
+            ' number becomes NUMVENTA. @NUMERO, which steps along with @NUMORDEN, goes into
             ' numventatimbrado and is written back to DETPC.ULTIMO. The final SELECT returns both
             ' values.
             sql = "DECLARE @NUMERO NUMERIC(18), @EXISTE NUMERIC(18), @NUMORDEN VARCHAR(18), " & vbCrLf & _
@@ -130,6 +130,7 @@ Partial Public Class VentasPunto
                     "		ELSE " & vbCrLf & _
                     "			BEGIN " & vbCrLf & _
                     "				SET @NUMORDEN = @NUMORDEN + 1 " & vbCrLf & _
+                    "				SET @NUMERO = @NUMERO + 1 " & vbCrLf & _
                     "				SET @NUMORDEN = ISNULL(REPLICATE('0',7-LEN(RTRIM(@NUMORDEN)))+ LTRIM(RTRIM(@NUMORDEN)),1) " & vbCrLf & _
                     "			END " & vbCrLf & _
                     "	END " & vbCrLf & _
@@ -550,6 +551,7 @@ Partial Public Class VentasPunto
                     sql = "SELECT CODCLIENTE FROM TIPOTARJETA WHERE CODTARJETA = @CODTARJETA AND CODEMPRESA = " & codEmpresa & " "
                     comando.CommandText = sql
 
+                    codCliente_tarjeta = 0
                     dr = comando.ExecuteReader()
                     If dr.HasRows Then
                         dr.Read()
@@ -619,9 +621,8 @@ Partial Public Class VentasPunto
                     cantidadCuotas = dtTarjeta.Rows(i)("cuotas")
                     importeCuota = drFormaCobro("ImporteFormaCobro")
                     ' Each instalment is the card amount divided by the number of instalments,
-                    ' rounded to whole units. Zero instalments throws a division error here, and
-                    ' the whole sale rolls back.
-                    importeDiferencia = Math.Round(importeCuota / cantidadCuotas, 0)
+                    ' rounded to whole units. Zero instalments write no instalments.
+                    If cantidadCuotas > 0 Then importeDiferencia = Math.Round(importeCuota / cantidadCuotas, 0)
                     strImporteCuota = importeDiferencia
                     strImporteCuota = strImporteCuota.Replace(".", "")
                     strImporteCuota = strImporteCuota.Replace(",", ".")
