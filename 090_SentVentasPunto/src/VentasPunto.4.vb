@@ -86,8 +86,8 @@ Partial Public Class VentasPunto
         cnn = New SqlClient.SqlConnection
 
         cnn = ser.Abrir
-        ' Both keys are taken before BeginTransaction, on the same connection the transaction will
-        ' use.
+        ' Both keys are taken here and taken again inside the transaction below, under locks held
+        ' until it ends.
         Dim CodVentas As Long = max.MaximoMas1("CODVENTA", "VENTAS", cnn)
 
         Dim codFactura As Long
@@ -114,15 +114,19 @@ Partial Public Class VentasPunto
         cmdTranVentas.Connection = cnn
         cmdTranVentas.Transaction = transCabDet
         Try
+            cmdTranVentas.CommandText = "SELECT ISNULL(MAX(CODVENTA),0) + 1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)"
+            CodVentas = cmdTranVentas.ExecuteScalar()
+            cmdTranVentas.CommandText = "SELECT ISNULL(MAX(CODINGRESO),0) + 1 FROM CAJAINGRESOS WITH (UPDLOCK, HOLDLOCK)"
+            codingreso = cmdTranVentas.ExecuteScalar()
             'Nueva Secuencia de Numeros
             sql = ""
             ' @NUMERO is DETPC.ULTIMO + 1 for this company, branch, IP, numerator and timbrado,
             ' and @NUMORDEN is the same value left-padded to 7 digits (ULTIMO 41 gives "0000042").
             ' The loop joins branch prefix, machine prefix and @NUMORDEN and checks VENTAS for
-            ' that number with the same branch, voucher type and timbrado. On a hit it adds 1 and
-            ' pads again ("0000042" taken gives "0000043"). The free number goes to NUMVENTA,
-            ' @NUMERO goes to NUMVENTATIMBRADO and back into DETPC, and the final SELECT returns
-            ' both.
+            ' that number with the same branch, voucher type and timbrado. On a hit it adds 1 to
+            ' both and pads again ("0000042" taken gives "0000043"). The free number goes to
+            ' NUMVENTA, @NUMERO goes to NUMVENTATIMBRADO and back into DETPC, and the final SELECT
+            ' returns both.
             sql = "DECLARE @NUMERO NUMERIC(18), @EXISTE NUMERIC(18), @NUMORDEN VARCHAR(18), " & vbCrLf & _
                   "@CONDICION INTEGER, " & vbCrLf & _
                   "@NUMEROCOMPROBANTE VARCHAR(20), " & vbCrLf & _
@@ -155,6 +159,7 @@ Partial Public Class VentasPunto
                   "		ELSE " & vbCrLf & _
                   "			BEGIN " & vbCrLf & _
                   "				SET @NUMORDEN = @NUMORDEN + 1 " & vbCrLf & _
+                  "				SET @NUMERO = @NUMERO + 1 " & vbCrLf & _
                   "				SET @NUMORDEN = ISNULL(REPLICATE('0',7-LEN(RTRIM(@NUMORDEN)))+ LTRIM(RTRIM(@NUMORDEN)),1) " & vbCrLf & _
                   "			END " & vbCrLf & _
                   "	END " & vbCrLf & _
@@ -527,14 +532,14 @@ Partial Public Class VentasPunto
                         "CODEMPRESA = " & codEmpresa & " "
                     cmdTranVentas.CommandText = sql
                     cmdTranVentas.Parameters.AddWithValue("@CODTARJETA", ValorNumericoSql(dtTarjeta.Rows(i).Item("CODTARJETA")))
+                    ' If the card type has no row, codAdmiClienteTarj is 0.
+                    codAdmiClienteTarj = 0
                     dr = cmdTranVentas.ExecuteReader()
                     If dr.HasRows Then
                         dr.Read()
-                        ' If the card type has no row, codAdmiClienteTarj keeps the value from the
-                        ' previous card, or 0 for the first one.
                         codAdmiClienteTarj = dr("CODCLIENTE")
-                        dr.Close()
                     End If
+                    dr.Close()
                     cmdTranVentas.Parameters.Clear()
 
                     sql = "SELECT CODCOMPROBANTE FROM TIPOCOMPROBANTE WHERE NUMTIPOCOMPRO = 'TAR' AND " & _
@@ -607,8 +612,9 @@ Partial Public Class VentasPunto
 
                     ' Instalment dates start at the card row's due date and advance after each
                     ' insert. A date on the 1st of a 31-day month moves 31 days (1 January to 1
-                    ' February); any other date moves 30 days (15 January to 14 February, 1
-                    ' February in a 28-day February to 3 March).
+                    ' February), a date on the 1st of a shorter month one calendar month (1
+                    ' February to 1 March); any other date moves 30 days (15 January to 14
+                    ' February).
                     fechaAmortiza = dtTarjeta.Rows(i).Item("vencimiento")
 
 
@@ -630,7 +636,7 @@ Partial Public Class VentasPunto
                         If CDate(fechaAmortiza).Day = 1 Then
                             If (System.DateTime.DaysInMonth(CDate(fechaAmortiza).Year, CDate(fechaAmortiza).Month) = 31) Then
                                 fechaAmortiza = CDate(fechaAmortiza).AddDays(31)
-                            Else : fechaAmortiza = CDate(fechaAmortiza).AddDays(30)
+                            Else : fechaAmortiza = CDate(fechaAmortiza).AddMonths(1)
                             End If
                         Else : fechaAmortiza = CDate(fechaAmortiza).AddDays(30)
                         End If
