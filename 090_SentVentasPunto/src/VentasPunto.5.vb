@@ -53,9 +53,9 @@ Partial Public Class VentasPunto
         cnn = New SqlClient.SqlConnection
         cnn = ser.Abrir
 
-        ' Both keys are taken on the connection before the transaction begins. numero becomes
-        ' CODVENTA for the sale, its lines and its instalments. maximo_b keys the cash receipt and
-        ' every payment row linked to it.
+        ' Both keys are taken here and taken again inside the transaction below, under locks held
+        ' until it ends. numero becomes CODVENTA for the sale, its lines and its instalments.
+        ' maximo_b keys the cash receipt and every payment row linked to it.
         numero = max.MaximoMas1("CODVENTA", "VENTAS", cnn)
         maximo_b = max.MaximoMas1("CODINGRESO", "CAJAINGRESOS", cnn)
         costo_promedio = 0
@@ -78,6 +78,10 @@ Partial Public Class VentasPunto
         e.Transaction = objTrans
 
         Try
+            e.CommandText = "SELECT ISNULL(MAX(CODVENTA),0) + 1 FROM VENTAS WITH (UPDLOCK, HOLDLOCK)"
+            numero = e.ExecuteScalar()
+            e.CommandText = "SELECT ISNULL(MAX(CODINGRESO),0) + 1 FROM CAJAINGRESOS WITH (UPDLOCK, HOLDLOCK)"
+            maximo_b = e.ExecuteScalar()
             sql = ""
 
             ' This batch numbers the receipt and inserts the sale in one round trip, inside the
@@ -508,8 +512,8 @@ Partial Public Class VentasPunto
                     If dr.HasRows Then
                         dr.Read()
                         codComprobanteTarjeta = dr.Item("CODCOMPROBANTE")
-                        dr.Close()
                     End If
+                    dr.Close()
 
 
                     Dim sumatoria, restaDividida, importeDividido As Decimal
@@ -566,11 +570,10 @@ Partial Public Class VentasPunto
                     cantidadCuotas = 0
 
                     ' Splits the card amount into equal rounded instalments and fixes the
-                    ' remainder afterwards. A cuotas value of 0 makes this Decimal division throw
-                    ' DivideByZeroException, and the whole sale rolls back.
+                    ' remainder afterwards. A cuotas value of 0 writes no instalments.
                     cantidadCuotas = dtTarjeta.Rows(X).Item("cuotas")
                     sumatoria = rowEncontradaTarjeta.Item("ImporteFormaCobro")
-                    importeDividido = Round(sumatoria / cantidadCuotas, 0)
+                    If cantidadCuotas > 0 Then importeDividido = Round(sumatoria / cantidadCuotas, 0)
                     importeCuota = importeDividido
                     importeCuota = importeCuota.Replace(".", "")
                     importeCuota = importeCuota.Replace(",", ".")
