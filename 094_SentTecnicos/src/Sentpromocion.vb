@@ -87,7 +87,7 @@ Public Class Sentpromocion
             ' batch. codigo is not used for the row and only reaches the audit entry. An empty
             ' table gives 1, and a MAX of 41 gives 42.
             sql = "DECLARE @CODIGO AS NUMERIC(18) " & vbCrLf &
-                  "SET @CODIGO = (SELECT ISNULL(MAX(CODPROMOCION), 0) + 1 FROM PROMOCION) " & vbCrLf &
+                  "SET @CODIGO = (SELECT ISNULL(MAX(CODPROMOCION), 0) + 1 FROM PROMOCION WITH (UPDLOCK, HOLDLOCK)) " & vbCrLf &
                   "INSERT INTO PROMOCION(CODPROMOCION,CODFAMILIA,CODLINEA,CODRUBRO,CODUSUARIO,CODEMPRESA,FECGRA ,DESDEFECHA,HASTAFECHA ,PORCENDESC,LUN,MAR,MIE,JUE,VIE,SAB,DOM, TipoVenta) " & vbCrLf &
                   "VALUES(@CODIGO, @CODFAMILIA, @CODLINEA, @CODRUBRO, @CODUSUARIO, @CODEMPRESA, GETDATE()," & vbCrLf &
                   " @DESDEFECHA, @HASTAFECHA, @PORCENDESC, " & vbCrLf &
@@ -337,7 +337,7 @@ Public Class Sentpromocion
                   "WHERE CODPROMOCION = " & codigo & " "
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
-            auditoria.InsertarTabla("PROMOCION", codigo, "PORCENTAJE DE DESCUENTO & DESCUENTO & ", CType(0, Byte), CType(0, Byte), CType(1, Byte), codUsuario, codEmpresa, cmd)
+            auditoria.InsertarTabla("PROMOCION", codigo, "PORCENTAJE DE DESCUENTO " & DESCUENTO & " ", CType(0, Byte), CType(0, Byte), CType(1, Byte), codUsuario, codEmpresa, cmd)
             myTrans.Commit()
             Eliminar = True
         Catch ex As Exception
@@ -436,14 +436,14 @@ Public Class Sentpromocion
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If Not dr Is Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
         Return codigo
     End Function
     Public Function DsRecorrerDescripcion(ByVal codigo As Long) As DataTable
         ' dtDescripcion is shared with DsRecorrerDescripcionSorteo and returned by reference, so
-        ' each call replaces the rows a caller may still hold. Errors are swallowed and leave the
+        ' each call replaces the rows a caller may still hold. Errors are shown and leave the
         ' table empty.
         dtDescripcion.Rows.Clear()
         ser.Abrir(sqlc)
@@ -476,6 +476,7 @@ Public Class Sentpromocion
             da = New SqlClient.SqlDataAdapter(cmd)
             da.Fill(dtDescripcion)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
@@ -526,7 +527,7 @@ Public Class Sentpromocion
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If Not dr Is Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
         Return codigo
