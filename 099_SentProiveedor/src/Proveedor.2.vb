@@ -88,7 +88,7 @@ Public Class Proveedor
             ' The new key is the highest CODPROVEEDOR in the whole table plus one, whatever the
             ' company. An empty table gives 1, and a top key of 41 gives 42.
             sql = "DECLARE @CODIGO AS NUMERIC(18) " &
-                  "SET @CODIGO = (SELECT ISNULL(MAX(CODPROVEEDOR), 0) + 1 FROM PROVEEDOR) " &
+                  "SET @CODIGO = (SELECT ISNULL(MAX(CODPROVEEDOR), 0) + 1 FROM PROVEEDOR WITH (UPDLOCK, HOLDLOCK)) " &
                   "INSERT INTO PROVEEDOR(CODPROVEEDOR, NUMPROVEEDOR, NOMBRE, APELLIDO, NUMCEDULA, RUC, DIRECCION, CODZONA, CODCIUDAD, " &
                   "TELEFONO, CELULAR, FAX, EMAIL, WEB, CODPLANCUENTA, " &
                   "OBSERVACION, CODCOMPROBANTE,CODCONDICION,CODPLANCUENTACHEQUE, PLAZOENTREGA,CANTIDADDIAS, BENEFICIARIO, CODUSUARIO, CODEMPRESA, FECGRA) " &
@@ -197,7 +197,7 @@ Public Class Proveedor
             sql = ""
             ' CODZONA and CODCIUDAD are fixed at 1 for quick entries rather than left NULL.
             sql = "DECLARE @CODIGO AS NUMERIC(18) " &
-                  "SET @CODIGO = (SELECT ISNULL(MAX(CODPROVEEDOR), 0) + 1 FROM PROVEEDOR) " &
+                  "SET @CODIGO = (SELECT ISNULL(MAX(CODPROVEEDOR), 0) + 1 FROM PROVEEDOR WITH (UPDLOCK, HOLDLOCK)) " &
                   "INSERT INTO PROVEEDOR(CODPROVEEDOR, NUMPROVEEDOR, NOMBRE, APELLIDO, NUMCEDULA, RUC, DIRECCION, " &
                    "TELEFONO, CELULAR, CODUSUARIO, CODEMPRESA, FECGRA, NROTIMBRADO, CODZONA, CODCIUDAD) " &
                   "VALUES(@CODIGO, @NUMPROVEEDOR, @NOMBRE, @APELLIDO, @NUMCEDULA, @RUC, @DIRECCION, " &
@@ -474,7 +474,7 @@ Public Class Proveedor
     ''' <summary>
     ''' Returns one row per city, labelled city / zone / department / country, with CODIGO holding
     ''' the city code. The inner joins drop any city whose zone has no matching department or
-    ''' country. Errors leave the table empty.
+    ''' country. Errors are shown and leave the table empty.
     ''' </summary>
     Public Function Zona(ByVal codEmpresa As Long) As DataTable
 
@@ -496,7 +496,9 @@ Public Class Proveedor
             da = New SqlDataAdapter(cmd)
             da.Fill(dtZona)
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
+        Finally
+            ser.Cerrar(sqlc)
         End Try
 
         Return dtZona
@@ -527,7 +529,7 @@ Public Class Proveedor
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             ser.Cerrar(sqlc)
         End Try
         Return res
@@ -558,6 +560,8 @@ Public Class Proveedor
             da.Fill(dtContacto)
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            ser.Cerrar(sqlc)
         End Try
 
 
@@ -608,7 +612,7 @@ Public Class Proveedor
         Try
             sql = ""
             sql = "DECLARE @CODIGO AS NUMERIC(18) " &
-                  "SET @CODIGO = (SELECT ISNULL(MAX(CODPROVEEDOR), 0) + 1 FROM PROVEEDOR) " &
+                  "SET @CODIGO = (SELECT ISNULL(MAX(CODPROVEEDOR), 0) + 1 FROM PROVEEDOR WITH (UPDLOCK, HOLDLOCK)) " &
                   "INSERT INTO PROVEEDOR(CODPROVEEDOR, NUMPROVEEDOR, NOMBRE, APELLIDO, " &
                   "NUMCEDULA, RUC, DIRECCION, CODZONA, CODCIUDAD, " &
                   "TELEFONO, CELULAR, FAX, EMAIL, WEB, CODPLANCUENTA, " &
