@@ -497,7 +497,7 @@ Public Class Proveedor
             sql = ""
             ' Same key rule as Insertar: highest CODPROVEEDOR in the table plus one, so 41 becomes
             ' 42 and an empty table starts at 1.
-            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODPROVEEDOR), 0) + 1 FROM PROVEEDOR) " & _
+            sql = "DECLARE @CODIGO AS NUMERIC(18) SET @CODIGO = (SELECT ISNULL(MAX(CODPROVEEDOR), 0) + 1 FROM PROVEEDOR WITH (UPDLOCK, HOLDLOCK)) " & _
                "INSERT INTO PROVEEDOR(CODPROVEEDOR, NUMPROVEEDOR, NOMBRE, APELLIDO, NUMCEDULA, " & _
                "RUC, DIRECCION, CODZONA, CODCIUDAD, TELEFONO, CELULAR, FAX, EMAIL, WEB, CODPLANCUENTA, " & _
                "OBSERVACION, CODCOMPROBANTE,CODCONDICION,CODPLANCUENTACHEQUE, " & _
