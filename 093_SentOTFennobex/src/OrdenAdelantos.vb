@@ -624,7 +624,7 @@ Public Class OrdenAdelantos
     Public Function InsertarSubPlanilla(ByVal codEmpresa As Long, ByVal codUsuario As Long, ByVal codOperacionPadre As Long, ByVal mes As String, ByVal anho As String, ByVal dtdetalle As DataTable, ByVal FECHA1 As String, ByVal FECHA2 As String, ByVal codigo_agente As String) As Boolean
 
         dt = dtdetalle
-        Dim codigo As Long = funcion.Maximo("CODOPERACION", "ADELANTOS") + 1
+        Dim codigo As Long
 
         ser.Abrir(sqlc)
         myTrans = sqlc.BeginTransaction(IsolationLevel.ReadCommitted, "InsertarImportarDatos")
@@ -632,6 +632,10 @@ Public Class OrdenAdelantos
         cmd.Transaction = myTrans
 
         Try
+
+            cmd.Parameters.Clear()
+            cmd.CommandText = "SELECT ISNULL(MAX(CODOPERACION), 0) + 1 FROM ADELANTOS WITH (UPDLOCK, HOLDLOCK)"
+            codigo = Convert.ToInt64(cmd.ExecuteScalar())
 
             sql = ""
             sql = "INSERT INTO ADELANTOS(CODOPERACION,MES,ANHO, FECGRA, CODUSUARIO, CODEMPRESA, FECHACOMPROBANTESDESDE, FECHACOMPROBANTESHASTA) " & _
