@@ -1579,6 +1579,7 @@ Public Class Orden
             da = New SqlDataAdapter(cmd)
             da.Fill(dtFormaPago)
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             ser.Cerrar(sqlc)
         End Try
