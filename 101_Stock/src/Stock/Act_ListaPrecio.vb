@@ -57,7 +57,7 @@ Partial Public Class Act_ListaPrecio
     ''' <summary>
     ''' Settings come from ElriVo.xml in the folder of the executing assembly. "Precios" = "1"
     ''' opens the form maximized, and PreciosColor1 and PreciosColor2 are colour names read with
-    ''' Color.FromName.
+    ''' Funcion.AColor.
     ''' </summary>
     Sub Configuraciones()
         Dim laApp As Reflection.Assembly = Reflection.Assembly.GetExecutingAssembly()
@@ -79,10 +79,10 @@ Partial Public Class Act_ListaPrecio
                     End If
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "PreciosColor1" Then
-                    TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "PreciosColor2" Then
-                    BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
