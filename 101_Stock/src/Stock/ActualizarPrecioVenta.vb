@@ -73,7 +73,7 @@ BottomRightColor.ColorChanged
     ''' Reads the gradient colours from ElriVo.xml in the folder of the executing assembly. The
     ''' file must exist and contain configuration/Usuario, or Load throws. Every add child there
     ''' needs a key attribute. Only the two ActualizarPrecioVentaColor keys are used; if one is
-    ''' listed twice, the later entry wins. A name Color.FromName doesn't know gives a colour with
+    ''' listed twice, the later entry wins. A name Funcion.AColor doesn't know gives a colour with
     ''' all ARGB parts zero.
     ''' </summary>
     Private Sub Configuraciones()
@@ -105,11 +105,11 @@ BottomRightColor.ColorChanged
             ' first keeps GetNamedItem away from them.
             If nodo.Name = "add" Then
                 If nodo.Attributes.GetNamedItem("key").Value = "ActualizarPrecioVentaColor1" Then
-                    Me.TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString())
                 End If
 
                 If nodo.Attributes.GetNamedItem("key").Value = "ActualizarPrecioVentaColor2" Then
-                    Me.BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString())
                 End If
 
             End If
