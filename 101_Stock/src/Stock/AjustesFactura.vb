@@ -214,10 +214,10 @@ Partial Public Class AjustesFactura
                     End If
                     If usuario.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
 
-                        Me.TopLeftColor.Color = System.Drawing.Color.FromName(usuario.Attributes.GetNamedItem("value").Value.ToString)
+                        Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(usuario.Attributes.GetNamedItem("value").Value.ToString)
                     End If
                     If usuario.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                        Me.BottomRightColor.Color = System.Drawing.Color.FromName(usuario.Attributes.GetNamedItem("value").Value.ToString)
+                        Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(usuario.Attributes.GetNamedItem("value").Value.ToString)
                     End If
             End Select
 
