@@ -80,10 +80,10 @@ Partial Public Class AjusteConsignacion
             'si el XML tiene sólo nodos "add"
             If xmlNode.Name = "add" Then
                 If xmlNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    TopLeftcolor.Color = Color.FromName(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftcolor.Color = Global.Funcion.Funcion.AColor(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If xmlNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    BottomRightColor.Color = Color.FromName(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
