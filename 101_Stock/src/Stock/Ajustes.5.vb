@@ -430,6 +430,7 @@ Partial Public Class Ajustes
         msg.lblMensaje.Text = "Desea imprimir este Comprobante"
         msg.ShowDialog()
         If msg.DialogResult = Windows.Forms.DialogResult.Yes Then
+            nomImpresora = ""
             Try
                 dr = sentdetpc.Ultimo(TextBox3.Tag, IpMaquinaImp, EmpCodigo, SucCodigo)
                 Try
@@ -437,11 +438,14 @@ Partial Public Class Ajustes
                         nomImpresora = dr("impresora")
                     Loop
                 Catch
+                    Throw
                 Finally
                     dr.Close()
                 End Try
-            Catch
-
+            Catch ex As Exception
+                Mensaje(ex.Message)
+                msg.Dispose()
+                Exit Sub
             End Try
 
 
@@ -475,6 +479,8 @@ Partial Public Class Ajustes
 
         MyReport.PrintOptions.PrinterName = printerName
         MyReport.PrintToPrinter(2, False, 0, 0)
+        MyReport.Close()
+        MyReport.Dispose()
     End Sub
 
     Public Function impcomprobante() As System.Data.DataSet
