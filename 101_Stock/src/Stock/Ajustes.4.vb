@@ -607,6 +607,10 @@ Partial Public Class Ajustes
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
 
         Catch
+            TxtMoneda1.DataBindings.Clear()
+            TxtMoneda2.DataBindings.Clear()
+            TxtMoneda1.Text = ""
+            TxtMoneda2.Text = ""
         Finally
 
 
