@@ -28,22 +28,25 @@ Partial Public Class Ajustes
     ''' </summary>
     Private Sub impresiondirecta()
 
+        nomImpresora = ""
         Try
-            ' Any failure while looking up the printer is caught, and printing then goes on with
-            ' whatever nomImpresora already holds.
+            ' A failure while looking up the printer is shown, and nothing is printed.
             dr = sentdetpc.Ultimo(CLng(TextBox3.Tag), IpMaquinaImp, EmpCodigo, SucCodigo)
             Try
                 ' If several rows come back, the last one read sets the printer. If none come
-                ' back, the previous value stays.
+                ' back, the name stays empty.
                 While dr.Read()
                     nomImpresora = CStr(dr("impresora"))
 
                 End While
             Catch aa As Exception
+                Throw
             Finally
                 dr.Close()
             End Try
         Catch ex1 As Exception
+            Mensaje(ex1.Message)
+            Exit Sub
         End Try
 
         Dim DsEntity As String
