@@ -334,11 +334,11 @@ Partial Public Class AjustesNuevo
         TextBox41.DataBindings.Add(New Binding("Tag", dtDescripcion, "CODUSUARIO"))
         Dim nivelCuenta As String
         nivelCuenta = funcion.Descripcion_Tabla("NIVELCUENTA", "USUARIO", "CODUSUARIO", TextBox41.Tag, EmpCodigo)
-        ' The level text is picked from UsuNivel: 1 Administrador, 2 Supervisor, any other value
-        ' Operador.
-        If UsuNivel = 1 Then
+        ' The level text is picked from the voucher user's level: 1 Administrador, 2 Supervisor,
+        ' any other value Operador.
+        If Val(nivelCuenta) = 1 Then
             nivelCuenta = "Administrador"
-        ElseIf UsuNivel = 2 Then
+        ElseIf Val(nivelCuenta) = 2 Then
             nivelCuenta = "Supervisor"
         Else
             nivelCuenta = "Operador"
