@@ -28,6 +28,8 @@ Partial Public Class AjustesNuevo
 
         reporte.PrintOptions.PrinterName = printerName
         reporte.PrintToPrinter(1, False, 0, 0)
+        reporte.Close()
+        reporte.Dispose()
     End Sub
 
     Public Function impcomprobante() As DataSet
