@@ -433,8 +433,12 @@ Partial Public Class AnalisisPresupuesto
 
         ' Percentage of profit over the net sale without VAT. With sales 1000, exempt 0, discount
         ' 100 and cost 600, the profit is 300 and this gives 300 * 100 / 900 = 33.33. If sales
-        ' plus exempt minus discount is zero, the Decimal division throws DivideByZeroException.
-        TxtMoneda3.Text = sentFuncion.Ajuste(((dutilidad * 100) / (dprecioventa + dtotexenta - dtotdesc)), 2)
+        ' plus exempt minus discount is zero, it shows 0.
+        If (dprecioventa + dtotexenta - dtotdesc) <> 0 Then
+            TxtMoneda3.Text = sentFuncion.Ajuste(((dutilidad * 100) / (dprecioventa + dtotexenta - dtotdesc)), 2)
+        Else
+            TxtMoneda3.Text = 0
+        End If
         TxtMoneda3.TextoSQL(TxtMoneda3.Text)
 
     End Sub
