@@ -444,9 +444,12 @@ Partial Public Class AutorizacionPresupuesto
         TxtMoneda1.Text = CDec(Tot_Utilidad_pie)
         TxtMoneda1.TextoSQL(TxtMoneda1.Text)
         ' The margin is profit over bruto plus neto minus discount. For example 55 * 100 / 145 =
-        ' 37.931…, passed to sentFuncion.Ajuste with 2. Decimal division throws when that base is
-        ' zero.
-        TxtMoneda3.Text = sentFuncion.Ajuste(((CDec(Tot_Utilidad_pie) * 100) / (CDec(Tot_bruto) + CDec(Tot_neto) - CDec(Tot_Desc_lin))), 2)
+        ' 37.931…, passed to sentFuncion.Ajuste with 2. When that base is zero it shows 0.
+        If (CDec(Tot_bruto) + CDec(Tot_neto) - CDec(Tot_Desc_lin)) <> 0 Then
+            TxtMoneda3.Text = sentFuncion.Ajuste(((CDec(Tot_Utilidad_pie) * 100) / (CDec(Tot_bruto) + CDec(Tot_neto) - CDec(Tot_Desc_lin))), 2)
+        Else
+            TxtMoneda3.Text = 0
+        End If
         TxtMoneda3.TextoSQL(TxtMoneda3.Text)
 
 
