@@ -256,9 +256,13 @@ Partial Public Class AutorizacionPresupuesto
                 Dim margenLocal As Decimal = totalNetoLocal - totalCostoLocal
                 txtmoneda16.Text = margenLocal
                 txtmoneda16.TextoSQL(txtmoneda16.Text)
-                ' The percentage is taken on the net total, not on cost: 25 × 100 / 100 = 25. The
-                ' net total must be nonzero here.
-                txtmoneda17.TextoSQL((((totalNetoLocal - totalCostoLocal) * 100) / totalNetoLocal))
+                ' The percentage is taken on the net total, not on cost: 25 × 100 / 100 = 25. A
+                ' line with zero net total shows 0.
+                If totalNetoLocal <> 0 Then
+                    txtmoneda17.TextoSQL((((totalNetoLocal - totalCostoLocal) * 100) / totalNetoLocal))
+                Else
+                    txtmoneda17.TextoSQL(0)
+                End If
 
                 ' The line's currency code is stored just before MakeDataSet is called.
                 TextBox7.Tag = dr("codmoneda")
