@@ -52,7 +52,6 @@ Namespace Stock
                     End If
 
                     caden = caden.Trim & DesdeE.ToString.Trim
-                    detTarjetas.Rows(Linea_8 - 1)("CodProducto") = TextBox5.Tag
 
 
 
@@ -213,7 +212,6 @@ Namespace Stock
                     End If
 
                     caden = caden.Trim & DesdeE.ToString.Trim
-                    detTarjetas.Rows(Linea_8 - 1)("CodProducto") = TextBox5.Tag
 
 
 
