@@ -85,8 +85,8 @@ Partial Public Class IntegracionContable
                   " AND (SELECT COUNT(CODCONFIGURACION) FROM CONFIGURACION WHERE CODEMPRESA = @EMPRESA AND CUEDIFCAMCOBRO IS NULL) = 0 " & _
                   " " & condicionesDevolucion & " " & _
                   " ORDER BY FECHADEVOLUCION, CODCOMPROBANTE " & _
-                  " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) + 1 FROM MOVIASIENTO) " & _
-                  " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) + 1 FROM MOVIASIENTO) " & _
+                  " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) + 1 FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " & _
+                  " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) + 1 FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " & _
                   " SET @CODSISTEMAS = (SELECT MAX(CODSISTEMAS) FROM SISTEMAS WHERE NUMSISTEMAS = '3' AND CODEMPRESA = @EMPRESA) " & _
                   " SET @CODMODULO =  " & CodModulo & " " & _
                   " OPEN CURSORDEVOLUCION " & _
@@ -438,8 +438,8 @@ Partial Public Class IntegracionContable
                   " " & condicionesDevolucion & " " & _
                   " GROUP BY D.FECHADEVOLUCION " & _
                   " ORDER BY FECHADEVOLUCION, NUMDEVOLUCION " & _
-                  " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) + 1 FROM MOVIASIENTO) " & _
-                  " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) + 1 FROM MOVIASIENTO) " & _
+                  " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) + 1 FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " & _
+                  " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) + 1 FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " & _
                   " SET @CODSISTEMAS = (SELECT MAX(CODSISTEMAS) FROM SISTEMAS WHERE NUMSISTEMAS = '2' AND CODEMPRESA = @EMPRESA) " & _
                   " SET @CODMODULO = " & CodModulo & " " & _
                   " OPEN CURSORDEVOLUCION " & _
