@@ -82,8 +82,8 @@ Partial Public Class IntegracionContable
                         " AND (SELECT COUNT(CODCONFIGURACION) FROM CONFIGURACION WHERE CODEMPRESA = @EMPRESA AND " & _
                         "CUEDIFCAMPAGO IS NULL) = 0  " & condicionesDevolucion & _
                         "  ORDER BY FECHADEVOLUCION, CODCOMPROBANTE " & _
-                        " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) + 1 FROM MOVIASIENTO) " & _
-                        " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) + 1 FROM MOVIASIENTO) " & _
+                        " SET @CODASIENTO = (SELECT ISNULL(MAX(CODASIENTO),0) + 1 FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " & _
+                        " SET @NUMMOVIMIENTO = (SELECT ISNULL(MAX(NUMMOVIMIENTO),0) + 1 FROM MOVIASIENTO WITH (UPDLOCK, HOLDLOCK)) " & _
                         " SET @CODSISTEMAS = (SELECT MAX(CODSISTEMAS) FROM SISTEMAS WHERE NUMSISTEMAS = '7' AND CODEMPRESA = @EMPRESA) " & _
                         " SET @CODMODULO = " & CodModulo & " " & _
                         " OPEN CURSORDEVOLUCION " & _
