@@ -267,8 +267,11 @@ Partial Public Class VentasPunto
         "WHERE V.CODVENTA = " & codigo_de_busqueda & " AND V.ESTADO <> 5"
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return (ds)
     End Function
 
@@ -290,8 +293,11 @@ Partial Public Class VentasPunto
                     " ISNULL(VH.NUMVEHICULO,'') AS NUMVEHICULO,ISNULL(VH.DESVEHICULO,'') AS DESVEHICULO, isnull(tc.electronico,0) as electronico FROM VENTAS V INNER JOIN CLIENTES C ON V.CODCLIENTE = C.CODCLIENTE INNER JOIN MONEDA M ON V.CODMONEDA = M.CODMONEDA INNER JOIN VENDEDOR VD ON V.CODVENDEDOR = VD.CODVENDEDOR INNER JOIN SUCURSAL S ON V.CODSUCURSAL = S.CODSUCURSAL INNER JOIN TIPOCOMPROBANTE TC ON V.CODCOMPROBANTE = TC.CODCOMPROBANTE LEFT OUTER JOIN CAJAFACTURASCOBRADAS CF ON V.CODVENTA = CF.CODVENTA LEFT OUTER JOIN CAJAINGRESOS CI ON CF.CODINGRESO = CI.CODINGRESO LEFT OUTER JOIN  CHOFERES CH ON CH.CODCHOFER = V.CODCHOFER LEFT OUTER JOIN  VEHICULOS VH ON VH.CODVEHICULO = V.CODVEHICULO   WHERE V.CODVENTA = " & codigo_de_busqueda & " AND V.ESTADO <> 5"
         da = New SqlDataAdapter(sql, cnn)
         ds = New DataSet
-        da.Fill(ds)
-        ser.Cerrar(cnn)
+        Try
+            da.Fill(ds)
+        Finally
+            ser.Cerrar(cnn)
+        End Try
         Return (ds)
     End Function
 
