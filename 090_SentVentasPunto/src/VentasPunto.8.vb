@@ -162,6 +162,9 @@ Partial Public Class VentasPunto
             cmd = New SqlCommand(sql, cnn) 'creamos el comando con la consulta sql y el sqlconnection
             dr = cmd.ExecuteReader() 'carga el new sqlcommand a un SqlDataReader
             Return dr
+        Catch
+            ser.Cerrar(cnn)
+            Throw
         Finally
 
         End Try
@@ -261,6 +264,9 @@ Partial Public Class VentasPunto
             cmd = New SqlCommand(sql, cnn)
             dr = cmd.ExecuteReader
             Return dr
+        Catch
+            ser.Cerrar(cnn)
+            Throw
         Finally
 
         End Try
@@ -357,8 +363,6 @@ Partial Public Class VentasPunto
             trans.Commit()
             Return True
         Catch ex As Exception
-            MsgBox(ex.ToString)
-
             Try
                 trans.Rollback("ComprobanteDesmarca")
             Catch ex2 As SqlException
@@ -366,6 +370,7 @@ Partial Public Class VentasPunto
                     Return False
                 End If
             End Try
+            MsgBox(ex.ToString)
 
             Return False
         Finally
@@ -461,6 +466,7 @@ Partial Public Class VentasPunto
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
 
         End Try
