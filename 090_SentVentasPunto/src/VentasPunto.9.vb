@@ -31,6 +31,7 @@ Partial Public Class VentasPunto
             DsRecorrerCheque = dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
 
         End Try
@@ -58,6 +59,7 @@ Partial Public Class VentasPunto
             DsRecorrerTarjeta = dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
 
         End Try
@@ -84,6 +86,7 @@ Partial Public Class VentasPunto
             Return dr
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ser.Cerrar(cnn)
         Finally
 
         End Try
