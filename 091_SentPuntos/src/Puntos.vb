@@ -376,7 +376,6 @@ Public Class Puntos
             myTrans.Commit()
             Return True
         Catch ex As Exception
-            MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("ModificarRetiro")
             Catch ex1 As SqlException
@@ -385,6 +384,7 @@ Public Class Puntos
                     Return False
                 End If
             End Try
+            MsgBox(ex.ToString)
             Return False
         Finally
             sqlc.Close()
@@ -447,7 +447,6 @@ Public Class Puntos
             myTrans.Commit()
             Return True
         Catch ex As Exception
-            MsgBox(ex.ToString)
             Try
                 myTrans.Rollback("InsertarPuntos")
             Catch ex2 As Exception
@@ -455,6 +454,7 @@ Public Class Puntos
                     Return False
                 End If
             End Try
+            MsgBox(ex.ToString)
             Return False
         Finally
             Call ser.Cerrar(sqlc)
