@@ -119,7 +119,7 @@ Partial Public Class VentasPunto
             If DateTime.DaysInMonth(CDate(TextBox5.Text).Year, CDate(TextBox5.Text).Month) = 31 Then
                 TextBox20.Text = CDate(TextBox5.Text).AddDays(frecuenciaTar + 1)
             Else
-                TextBox20.Text = CDate(TextBox5.Text).AddDays(frecuenciaTar)
+                TextBox20.Text = If(frecuenciaTar = 30, CDate(TextBox5.Text).AddMonths(1), CDate(TextBox5.Text).AddDays(frecuenciaTar))
             End If
         Else
             ' The Date is turned into text using the current culture's date format.
