@@ -62,11 +62,11 @@ Public Class OrdenProduccionFabrica
             "       @CODIGO AS NUMERIC(18) " & vbCrLf & _
             "       SET @CODIGO = (SELECT ISNULL(MAX(CODORDENPRODUCCION), 0) + 1 FROM ORDENPRODUCCIONFABRICA) " & vbCrLf & _
             "       SET @CONDICION = 10 " & vbCrLf & _
-            "       SET @NUMORDEN = (SELECT ISNULL(D.ULTIMO+1, 1) AS ULTIMO FROM DETPC D " & vbCrLf & _
+            "       SET @NUMORDEN = ISNULL((SELECT D.ULTIMO+1 AS ULTIMO FROM DETPC D " & vbCrLf & _
             "       WHERE D.CODEMPRESA = " & codEmpresa & " " & vbCrLf & _
             "       AND D.CODSUCURSAL = " & codSucursalPertenece & " " & vbCrLf & _
             "       AND D.IP = @IP " & vbCrLf & _
-            "       AND D.CODCOMPROBANTE = " & codComprobante & ") " & vbCrLf & _
+            "       AND D.CODCOMPROBANTE = " & codComprobante & "), 1) " & vbCrLf & _
             "       WHILE @CONDICION = 10 " & vbCrLf & _
             vbTab & "    BEGIN " & vbCrLf & _
             vbTab & vbTab & "    SELECT @EXISTE=ISNULL(MAX(CODORDENPRODUCCION),0) FROM ORDENPRODUCCIONFABRICA " & vbCrLf & _
