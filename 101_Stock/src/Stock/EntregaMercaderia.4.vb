@@ -261,8 +261,8 @@ Partial Public Class EntregaMercaderia
             If KeyAscii = 42 Then
                 KeyAscii = 0
                 Call buscar_tabla("SUCURSAL", "CODSUCURSAL", "NUMSUCURSAL", "DESSUCURSAL")
-                TextBox17.Tag = sentFuncion.Descripcion_Tabla("NUMSUCURSAL", "SUCURSAL", "CODSUCURSAL", Campo_clave_tablas, Principal.EmpCodigo, True)
-                Label31.Text = sentFuncion.Descripcion_Tabla("CODSUCURSAL", "SUCURSAL", "DESSUCURSAL", Campo_clave_tablas, Principal.EmpCodigo, True)
+                TextBox17.Text = sentFuncion.Descripcion_Tabla("NUMSUCURSAL", "SUCURSAL", "NUMSUCURSAL", Campo_clave_tablas, Principal.EmpCodigo, True)
+                Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "NUMSUCURSAL", Campo_clave_tablas, Principal.EmpCodigo, True)
             End If
         End If
         If KeyAscii = 0 Then
