@@ -573,11 +573,10 @@ Partial Public Class EntregaMercaderiaRemision
             If KeyAscii = 42 Then
                 KeyAscii = 0
                 Me.buscar_tabla("SUCURSAL", "CODSUCURSAL", "NUMSUCURSAL", "DESSUCURSAL")
-                ' Tag and Text are read from the row matched on NUMSUCURSAL. Label59 reads
-                ' DESSUCURSAL from the row matched on CODSUCURSAL.
+                ' Tag, Text and Label59 are read from the row matched on NUMSUCURSAL.
                 TextBox37.Tag = sentFuncion.Descripcion_Tabla("CODSUCURSAL", "SUCURSAL", "NUMSUCURSAL", Campo_clave_tablas, EmpCodigo, True)
                 TextBox37.Text = sentFuncion.Descripcion_Tabla("NUMSUCURSAL", "SUCURSAL", "NUMSUCURSAL", Campo_clave_tablas, EmpCodigo, True)
-                Label59.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", Campo_clave_tablas, EmpCodigo, True)
+                Label59.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "NUMSUCURSAL", Campo_clave_tablas, EmpCodigo, True)
             End If
         End If
         If KeyAscii = 0 Then
