@@ -312,11 +312,13 @@ Partial Public Class AnularTransferencia
                     FacturacionElectronicaServices = New Ws(Principal.FAC_URL)
                     enviarComprobante = FacturacionElectronicaServices.Anular(TextBox4.Tag, cdc, Label8.Text, EmpCodigo, 6)
                 Else
+                    _resultado = False
                     enviarconsulta(TextBox4.Text, Importe, TextBox4.Tag, cdc, dias)
                     If _resultado = False Then
                         MsgBox("Inconvenientes en la anulacion, no se pudo realizar el proceso" & vbCrLf & "Consulte con su Adminsitrador o Soporte")
                         Exit Sub
                     End If
+                    Exit Sub
                 End If
 
                 If enviarComprobante = False Then
@@ -614,7 +616,7 @@ Partial Public Class AnularTransferencia
                             TextBox3.Focus()
                         End If
                     End If
-                    _resultado = True
+                    _resultado = enviarComprobante
                 End If
             End If
         End If
