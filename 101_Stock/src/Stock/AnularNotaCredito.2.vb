@@ -226,11 +226,13 @@ Public Class AnularNotaCredito
                 dias = Math.Abs(DateDiff(DateInterval.Minute, actual, localElement, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1))
 
                 If Not (dias < 2880) Then
+                    _resultado = False
                     enviarconsulta(TextBox4.Text, TextBox4.Tag, CDC, CInt(dias))
                     If _resultado = False Then
                         MsgBox("Inconvenientes en la anulacion, no se pudo realizar el proceso" + Chr(13) + Chr(10) + "Consulte con su Adminsitrador o Soporte")
                         Exit Sub
                     End If
+                    Exit Sub
                 Else
                     FAC_URL = sentFuncion.Descripcion_Tabla("FAC_URL", "VENTASCONFIG", " CODEMPRESA = " + EmpCodigo.ToString + "---AVE MARIA", "", EmpCodigo)
                     FacturacionElectronicaServices = New JalreNix.Ws(FAC_URL)
