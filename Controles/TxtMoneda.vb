@@ -17,6 +17,23 @@ Namespace TxtMoneda
 
         Public Sub New()
             MyBase.New()
+            AddHandler DataBindings.CollectionChanged, AddressOf Enlazado
+        End Sub
+
+        Private Sub Enlazado(ByVal sender As Object, ByVal e As CollectionChangeEventArgs)
+            If e.Action = CollectionChangeAction.Add Then AddHandler CType(e.Element, Binding).Parse, AddressOf Leer
+        End Sub
+
+        ''' <summary>
+        ''' A bound Text goes back to its column as the current culture reads it, thousands grouped
+        ''' ("1.000" is 1000 under es-PY), as Windows' binding does; Mono's converter refuses the
+        ''' separator, and the box could not be left.
+        ''' </summary>
+        Private Shared Sub Leer(ByVal sender As Object, ByVal e As ConvertEventArgs)
+            Dim numero As Decimal
+            If TypeOf e.Value Is String AndAlso e.DesiredType IsNot GetType(String) AndAlso Decimal.TryParse(CStr(e.Value), NumberStyles.Number, CultureInfo.CurrentCulture, numero) Then
+                e.Value = Convert.ChangeType(numero, e.DesiredType, CultureInfo.CurrentCulture)
+            End If
         End Sub
 
         Private _decimales As Object
