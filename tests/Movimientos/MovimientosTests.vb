@@ -145,6 +145,25 @@ Public Class MovimientosTests
         Assert.Equal(antes, stock())
     End Sub
 
+    ''' <summary>The product's cost, shown with its thousands grouped ("1.000"), lets the user leave its box, as Tab does.</summary>
+    <Fact>
+    Public Sub Ajuste_ElCostoConMilesDelProducto_DejaSalirDeSuCaja()
+        Dim salida As New System.ComponentModel.CancelEventArgs
+        Using New Cultura("es-PY")
+            Dim f As New Ajustes
+            Cerrando(Sub()
+                         f.Show()
+                         Application.DoEvents()
+                         f.cmdNuevo.PerformClick()
+                         Escribir(f.TextBox3, "AJU")
+                         Escribir(f.TextBox9, "3100")
+                         GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TxtMoneda4, {salida})
+                         f.Close()
+                     End Sub)
+        End Using
+        Assert.False(salida.Cancel)
+    End Sub
+
     <Fact>
     Public Sub OrdenCompra_GrabaLaOrdenConSusLineas_NumeraDesdeElPuntoDeExpedicion_YModificaSinPerderLineas()
         Using New Cultura("es-PY")
