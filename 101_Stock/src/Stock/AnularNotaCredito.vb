@@ -149,7 +149,7 @@ FROM VISTA_CABECERA_NOTADECREDITO_DE WHERE CODDEVOLUCION = " & codigo)
             Dim descripComprobanteSET As String = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "COMPROBANTESET", "CODCOMPROBANTESET", codComprobanteSet, EmpCodigo, True)
             Dim html As String = sentFuncion.GetHTMLBodyCancelacionDE(razonSocial, cdc, cdc.Substring(11, 13), fechaEmision, ruc, descripComprobanteSET, sentFuncion.Descripcion_Tabla("TIMBRADO", "DEVOLUCION", "CODDEVOLUCION", codigo, EmpCodigo, True), EmpDescripcion)
 
-            Dim corr As String = GetCorreos(TextBox1.Tag)
+            Dim corr As String = GetCorreos(sentFuncion.Validar_Tabla("CODCLIENTE", "DEVOLUCION", "CODDEVOLUCION", codigo, EmpCodigo, True))
             Dim correo As New Emailer.Correo
 
             correo.Destinatario = corr
@@ -356,14 +356,6 @@ FROM VISTA_CABECERA_NOTADECREDITO_DE WHERE CODDEVOLUCION = " & codigo)
                     Limpiar()
                     TextBox3.Focus()
                     Exit Function
-                Else
-                    'actualizarda la cabecera de la cobranza y anular los detalles 
-                    If Not zalroRex.AnularNC_Caja(codCobranza, CANDECIMALESIMPORTE, MONEDA1, UsuCodigo, EmpCodigo) Then
-                        Mensaje("Error al intentar anular Nota de Crédito en CAJA")
-                        Limpiar()
-                        TextBox3.Focus()
-                        Exit Function
-                    End If
                 End If
             End If
 
@@ -374,14 +366,17 @@ FROM VISTA_CABECERA_NOTADECREDITO_DE WHERE CODDEVOLUCION = " & codigo)
                     'DE
                     Dim cdc As String = sentFuncion.Descripcion_Tabla("CDC", "DevolucionDE", "CODDEVOLUCION =" & TextBox4.Tag & " -----", 1, 1, True)
 
-                    Dim motivo As New FacturacionElectronica.frmMotivoCancelacion(0)
+                    Using motivo As New FacturacionElectronica.frmMotivoCancelacion(0)
                     motivo.ShowDialog()
 
 
                     If motivo.DialogResult = Windows.Forms.DialogResult.Yes Then
                         If Await FacturacionElectronica.Cancelacion.AnularComprobante(cdc, motivo.cbxMotivoSET.Text, motivo.cbxMotivoSET.SelectedValue, TextBox4.Text.Trim.Substring(0, 3), FacturacionElectronica.DevolucionDE.getDatosTabla) Then
                             motivo.Dispose()
-                            Dim t As New Task(Sub() EnviarCorreoAnulacion(TextBox4.Tag, cdc, FacturacionElectronica.DevolucionDE.getDatosTabla.codComprobanteSet))
+                            Dim codDevolucion As Long = Val(TextBox4.Tag)
+                            Dim codComprobanteSet As Integer = FacturacionElectronica.DevolucionDE.getDatosTabla.codComprobanteSet
+                            Dim t As New Task(Sub() EnviarCorreoAnulacion(codDevolucion, cdc, codComprobanteSet))
+                            t.ContinueWith(Sub(r) Mensaje("Error al enviar correo de anulación: " & r.Exception.GetBaseException.Message), System.Threading.CancellationToken.None, TaskContinuationOptions.OnlyOnFaulted, TaskScheduler.FromCurrentSynchronizationContext())
                             t.Start()
                         Else
                             Exit Function
@@ -389,13 +384,14 @@ FROM VISTA_CABECERA_NOTADECREDITO_DE WHERE CODDEVOLUCION = " & codigo)
                     Else
                         Exit Function
                     End If
+                    End Using
                 ElseIf TipoOperacion = Tipo.Inutilizar Then
                     Dim estadoSET As String = sentFuncion.Descripcion_Tabla("ESTADOSET", "DevolucionDE", "CODDEVOLUCION =" & TextBox4.Tag & " -----", 1, 1, True)
                     If estadoSET.ToUpper <> "Rechazado" Then
                         MsgBox("Comprobante no posee estado Rechazado por lo que no se puede inutilizar esta numeración", MsgBoxStyle.Information, "Inutilización")
                         Exit Function
                     Else
-                        Dim motivo As New FacturacionElectronica.frmMotivoCancelacion(0)
+                        Using motivo As New FacturacionElectronica.frmMotivoCancelacion(0)
                         motivo.ShowDialog()
 
 
@@ -406,9 +402,22 @@ FROM VISTA_CABECERA_NOTADECREDITO_DE WHERE CODDEVOLUCION = " & codigo)
                                 Mensaje("Comprobante no se pudo inutilizar en la SET")
                                 Exit Function
                             End If
+                        Else
+                            Exit Function
                         End If
+                        End Using
                     End If
 
+                End If
+            End If
+
+            If codCobranza > 0 Then
+                'actualizarda la cabecera de la cobranza y anular los detalles 
+                If Not zalroRex.AnularNC_Caja(codCobranza, CANDECIMALESIMPORTE, MONEDA1, UsuCodigo, EmpCodigo) Then
+                    Mensaje("Error al intentar anular Nota de Crédito en CAJA")
+                    Limpiar()
+                    TextBox3.Focus()
+                    Exit Function
                 End If
             End If
 
