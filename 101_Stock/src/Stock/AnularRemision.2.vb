@@ -282,7 +282,7 @@ FROM VISTA_CABECERA_NOTAREMISION_DE WHERE CODIGO = " & codigo)
             Dim tipoComprobante As String = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "COMPROBANTESET", "CODCOMPROBANTESET", codComprobanteSet, EmpCodigo, True)
 
             Dim html As String = Principal.sentFunction.GetHTMLBodyCancelacionDE(razonSocialReceptor, cdc, cdc.Substring(11, 13), fechaEmision, receptor, tipoComprobante, numeroTimbrado, Principal.EmpDescripcion)
-            Dim correoCliente As String = Principal.GetCorreos(Label12.Tag)
+            Dim correoCliente As String = Principal.GetCorreos(codCliente)
 
             Dim correo As New Emailer.Correo
             correo.Destinatario = correoCliente
@@ -338,9 +338,11 @@ AND VE.NUMREMISION = '" & TextBox4.Text.Replace("'", "''") & "'")
                                                   End Sub)
                             tarea.Start()
                         Else
+                            frm.Dispose()
                             Exit Sub
                         End If
                     Else
+                        frm.Dispose()
                         Exit Sub
                     End If
                     frm.Dispose()
@@ -374,6 +376,7 @@ AND VE.NUMREMISION = '" & TextBox4.Text.Replace("'", "''") & "'")
                     End If
 
                 End If
+                frmOrden.Dispose()
             End If
 
         End If
