@@ -61,11 +61,12 @@ Partial Public Class AnularRemisionElectronico
     Private Sub Anular_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim resultado As System.Windows.Forms.DialogResult = MessageBox.Show("¿Desea anular un comprobante electrónico?", "Confirmación", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         Dim resultadoRechazado As System.Windows.Forms.DialogResult = MessageBox.Show("¿El documento se encuentra rechazado?", "Confirmación", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        If resultadoRechazado Or resultado = DialogResult.No Then
+        If resultadoRechazado = DialogResult.No Or resultado = DialogResult.No Then
             'si el comprobante a anular se encuentra 'Aprobado' no puede tratarse en esta ventana
             'si el comprobante a anular se encuentra 'Pendiente' no puede tratarse en esta ventana
             'solo los rechazados pueden concluir en este proceso
             MessageBox.Show("Atención, Esta pantalla es para anular solamente documentos electrónicos rechazados.", "Advertencia", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End If
             Call Principal.AsignarEventos(Me)
             Call Texto()
             Call Limpiar()
@@ -85,7 +86,6 @@ Partial Public Class AnularRemisionElectronico
                 Label20.Text = "REMISION"
                 TextBox4.Focus()
             End If
-        End If
 
     End Sub
 
@@ -285,7 +285,7 @@ Partial Public Class AnularRemisionElectronico
         Dim labelx As New Label
         If sentFuncion.TraeImporte("count(CODVENTA)", "REMISION", "CODCOMPROBANTE = " & TextBox3.Tag & " and NUMREMISION", TextBox4.Text.Trim, EmpCodigo) > 1 Then
             Mensaje("Hay mas de 1 remision con el mismo número")
-            Call Buscar_Tabla_Ultimo("REMISION VE LEFT JOIN VENTAS V ON V.CODVENTA=VE.CODVENTA LEFT JOIN PRESUPUESTOVENTAS PV ON PV.CODPRESUPUESTO=VE.CODPRESUPUESTO", "CONVERT(VARCHAR(10), FECHAENTREGA, 103)", "VE.CODVENTA", "(RTRIM(v.NUMVENTA) + ' - ' + CASE v.MODALIDADPAGO WHEN 0 THEN 'CONTADO' WHEN 1 THEN 'CREDITO' END)", "Buscar Remisiones", "NUMREMISION = '" & TextBox4.Text.Replace("'", "''") & "' AND V.ESTADO <> 1 AND VE.CODCOMPROBANTE = " & TextBox3.Tag & " AND VE.CODEMPRESA = ", " VE.CODVENTA,v.NUMVENTA,V.MODALIDADPAGO,FECHAENTREGA", "", "", "", "", "", "", "", "", "")
+            Call Buscar_Tabla_Ultimo("REMISION VE LEFT JOIN VENTAS V ON V.CODVENTA=VE.CODVENTA LEFT JOIN PRESUPUESTOVENTAS PV ON PV.CODPRESUPUESTO=VE.CODPRESUPUESTO", "CONVERT(VARCHAR(10), FECHAENTREGA, 103)", "VE.CODREMISION", "(RTRIM(v.NUMVENTA) + ' - ' + CASE v.MODALIDADPAGO WHEN 0 THEN 'CONTADO' WHEN 1 THEN 'CREDITO' END)", "Buscar Remisiones", "NUMREMISION = '" & TextBox4.Text.Replace("'", "''") & "' AND V.ESTADO <> 1 AND VE.CODCOMPROBANTE = " & TextBox3.Tag & " AND VE.CODEMPRESA = ", " VE.CODREMISION,v.NUMVENTA,V.MODALIDADPAGO,FECHAENTREGA", "", "", "", "", "", "", "", "", "")
             If campo_clave_tablas <> 0 Then
                 TextBox4.Tag = campo_clave_tablas
             End If
@@ -316,7 +316,7 @@ Partial Public Class AnularRemisionElectronico
             Call Limpiar()
         End If
 
-        If sentFuncion.Maximo("CODVENTA", "REMISION WHERE CODREMISION = " & TextBox4.Tag & " ") > 0 Then
+        If sentFuncion.Maximo("CODVENTA", "REMISION WHERE CODREMISION = " & Val(TextBox4.Tag) & " ") > 0 Then
             Mensaje("Esta REMISION  no se puede ANULAR porque ya tiene una venta aplicada")
             TextBox4.Focus()
         End If
@@ -412,7 +412,7 @@ Partial Public Class AnularRemisionElectronico
                         Mensaje("Esta REMISION  no se puede ANULAR porque ya tiene una venta aplicada")
                     Else
                         Dim comprobante As Integer = funcion.Descripcion_Tabla("CODCOMPROBANTE", "REMISION", "CODREMISION =" & TextBox4.Tag & " -----", 1, 1)
-                        Dim esElectronico As Integer = funcion.Descripcion_Tabla("ELECTRONICO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", comprobante, 1)
+                        Dim esElectronico As Integer = funcion.Descripcion_Tabla("ELECTRONICO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", comprobante, EmpCodigo)
                         If esElectronico Then
                             Dim estadoSet As String = sentFuncion.Descripcion_Tabla("ISNULL(ESTADOSET,'Pendiente')", "REMISIONDE", "CODREMISION =" & TextBox4.Tag & " -----", 1, 1)
                             If Not estadoSet = Nothing Then
