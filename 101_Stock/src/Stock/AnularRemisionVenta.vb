@@ -197,6 +197,7 @@ Partial Public Class AnularRemisionVenta
         Frmld.ShowDialog()
         Dim rta As DialogResult
         rta = Frmld.DialogResult
+        Frmld.Dispose()
 
         If rta = Windows.Forms.DialogResult.Yes Then
 
@@ -209,7 +210,6 @@ Partial Public Class AnularRemisionVenta
 
             End If
 
-            Frmld.Dispose()
             TextBox3.Focus()
         End If
     End Sub
