@@ -325,7 +325,7 @@ Partial Public Class AnularTransferencias
     End Sub
 
     Private Sub TextBox4_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox4.TextChanged
-
+        Label6.Text = ""
     End Sub
 
     Private Sub Label7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label7.Click
