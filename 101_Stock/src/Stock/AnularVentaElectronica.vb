@@ -44,8 +44,9 @@ Partial Public Class AnularVentaElectronica
     Private Sub Anular_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim CONFIRMACION As System.Windows.Forms.DialogResult = MessageBox.Show("¿Desea anular un comprobante electrónico?", "Confirmación", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         Dim CONFIRMACION2 As System.Windows.Forms.DialogResult = MessageBox.Show("¿El documento se encuentra rechazado?", "Confirmación", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        If CONFIRMACION2 Or CONFIRMACION = Windows.Forms.DialogResult.No Then
+        If CONFIRMACION2 = Windows.Forms.DialogResult.No Or CONFIRMACION = Windows.Forms.DialogResult.No Then
             MessageBox.Show("Atención, Esta pantalla es para anular solamente documentos electrónicos rechazados.", "Advertencia", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End If
             Principal.AsignarEventos(Me)
             Texto()
             Limpiar()
@@ -53,7 +54,6 @@ Partial Public Class AnularVentaElectronica
             TextBox3.Text = "FAC"
             TextBox3_Validated(Nothing, Nothing)
             TextBox4.Focus()
-        End If
     End Sub
     Private Sub Texto()
         dtDetalle = New DataTable("DETALLE")
@@ -388,6 +388,9 @@ FROM VISTA_CABECERA_VENTA_DE WHERE CODVENTA = " & codVenta)
         ElseIf sentFuncion.Maximo("CODVENTA", "DEVOLUCION WHERE CODVENTA = " & Val(TextBox4.Tag) & " AND ESTADO=0 AND CODVENTA Is NOT NULL ") > 0 Then
             Principal.Mensaje("Esta venta no se puede anular porque existe una Devolución", Nothing)
             TextBox3.Focus()
+        ElseIf CODTRANSFERENCIA <> 0 AndAlso Principal.funcion.Maximo("CODTRANSFERENCIA", "MOVIASIENTOMOVI WHERE CODTRANSFERENCIA = " & CODTRANSFERENCIA & " ") > 0 Then
+            Principal.Mensaje("No se puede anular. La transferencia tiene generado el asiento correspondiente", Nothing)
+            TextBox3.Focus()
         Else
             sucursal = Principal.funcion.Validar_Tabla("CODSUCURSAL", "VENTAS", "CODVENTA", TextBox4.Tag, Principal.EmpCodigo, "")
             If MsgBox("¿Estás seguro de anular este comprobante?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Anular") = vbYes Then
@@ -397,9 +400,9 @@ FROM VISTA_CABECERA_VENTA_DE WHERE CODVENTA = " & codVenta)
                     Dim respuestaSet As String = sentFuncion.Descripcion_Tabla("ISNULL(ESTADOSET,'Pendiente')", "VENTASDE", "CODVENTA =" & TextBox4.Tag & " -----", 1, 1)
                     If respuestaSet <> Nothing Then
                         If respuestaSet.ToUpper.Trim = "RECHAZADO" Then
-                            If CODTRANSFERENCIA <> 0 Then EliminarTransferencia(CODTRANSFERENCIA)
                             If sentVentas.Anular(TextBox4.Tag, sucursal, dtDetalle, dtCobranza, TextBox3.Tag, Principal.EmpCodigo, TextBox4.Text, moneda, "", "", "", TextBox1.Tag, Label4.Text, TxtMoneda4.TxtMonedaBase, TextBox2.Tag, TextBox5.Tag) = True Then
                                 Principal.Mensaje("Comprobante anulado correctamente", Nothing)
+                                If CODTRANSFERENCIA <> 0 Then EliminarTransferencia(CODTRANSFERENCIA)
                                 Limpiar()
                             Else
                                 Principal.Mensaje("Comprobante no ha sido anulado", Nothing)
@@ -415,9 +418,9 @@ FROM VISTA_CABECERA_VENTA_DE WHERE CODVENTA = " & codVenta)
                         MsgBox("El comprobante aún no tiene una respuesta de la SET")
                     End If
                 Else
-                    If CODTRANSFERENCIA <> 0 Then EliminarTransferencia(CODTRANSFERENCIA)
                     If sentVentas.Anular(TextBox4.Tag, sucursal, dtDetalle, dtCobranza, TextBox3.Tag, Principal.EmpCodigo, TextBox4.Text, moneda, "", "", "", TextBox1.Tag, Label4.Text, TxtMoneda4.TxtMonedaBase, TextBox2.Tag, TextBox5.Tag) = True Then
                         Principal.Mensaje("Comprobante anulado correctamente", Nothing)
+                        If CODTRANSFERENCIA <> 0 Then EliminarTransferencia(CODTRANSFERENCIA)
                         Limpiar()
                     Else
                         Principal.Mensaje("Comprobante no ha sido anulado", Nothing)
