@@ -606,7 +606,7 @@ Partial Public Class AperturaInventario
         ' When reprinting, the list is rebuilt from the transfers linked to the period shown in
         ' Label6.
         If Reimpresion = 1 Then
-            dt = funcion._dt("SELECT * FROM TRANSFERENCIAINVENTARIO WHERE CODINVENTARIOAPERTURA = " & Val(Label6.Text.Trim))
+            dt = funcion._dt("SELECT * FROM TRANSFERENCIAINVENTARIO WHERE CODINVENTARIOAPERTURA = " & Val(Label6.Tag))
             Dim i As Long
             For i = 0 To dt.Rows.Count - 1
                 CodTransferencia = CodTransferencia & dt.Rows(i).Item("CODTRANSFERENCIA") & ","
