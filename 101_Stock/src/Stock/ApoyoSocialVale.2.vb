@@ -353,7 +353,7 @@ Partial Public Class ApoyoSocialVale
                 Call Mensaje("El registro no se ha grabado, vuelva a intentarlo", WinPopup1)
                 Exit Sub
             End If
-            Textbox4.Tag = Principal.funcion.Descripcion_Tabla("NUMAJUSTE", "AJUSTE", "CODAJUSTE", Me.TextBox1.Text, EmpCodigo) 'Validar
+            Textbox4.Tag = Principal.funcion.Descripcion_Tabla("NUMAPOYO", "APOYOSOCIAL", "CODAPOYO", Me.TextBox1.Text, EmpCodigo) 'Validar
             If Textbox4.Text <> Textbox4.Tag Then
                 Me.Textbox4.Text = Textbox4.Tag
                 Call Mensaje("Registro grabado con Numero " & Textbox4.Text, WinPopup1)
