@@ -165,6 +165,8 @@ Partial Public Class ApoyoSocialVale
                     reporte.PrintOptions.PrinterName = nomImpresora
                     ' One copy, not collated. Start and end page 0 print every page.
                     reporte.PrintToPrinter(1, False, 0, 0)
+                    reporte.Close()
+                    reporte.Dispose()
                 End If
 
 
