@@ -245,6 +245,7 @@ Partial Public Class ApoyoSocialVale
         TextBox9.Text = detAjustes.Rows(Linea - 1).Item("Codigo")
         TextBox9.Tag = detAjustes.Rows(Linea - 1).Item("CodProveedor")
         TextBox10.Text = detAjustes.Rows(Linea - 1).Item("Descripcion")
+        TextBox13.Tag = detAjustes.Rows(Linea - 1).Item("CodVale")
         TxtMoneda3.TextoSQL(CDec(detAjustes.Rows(Linea - 1).Item("Monto")))
         MakeTotales()
         TextBox9.Focus()
