@@ -19,9 +19,9 @@ Partial Public Class AutoFactura
         ivaporcentaje = TxtMoneda17.Text
 
         preciocosto = CType(TxtMoneda4.Text, Decimal)
-        ' The line is exempt when TxtMoneda6 holds zero. Otherwise it is taxed: quantity 3, cost
+        ' The line is exempt when the VAT rate (TxtMoneda17) is zero. Otherwise it is taxed: quantity 3, cost
         ' 1000 and 10% give Gravada 3000 and Iva 300, rounded to candecimales.
-        If CType(TxtMoneda6.Text, Double) = 0 Then
+        If ivaporcentaje = 0 Then
             Exenta = cantidad * costo
             Gravada = 0
             Iva = 0
