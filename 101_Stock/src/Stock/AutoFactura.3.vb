@@ -112,11 +112,17 @@ Partial Public Class AutoFactura
         ' modifies. With any other caption nothing is saved, but the form is still cleared below.
         If Me.cmdGrabar.Text = "&Grabar" Then
 
+            If TextBox4.Text.Trim.Length < 6 Then
+                Mensaje("El número de comprobante debe tener al menos seis caracteres")
+                TextBox4.Focus()
+                Exit Sub
+            End If
+
             ' TextBox4 needs at least six characters. For "123456…" the two parts are "123" (first
-            ' three) and "456" (next three). The second part is cut after Trim and the first is
-            ' not, so leading spaces shift them apart. CDate throws if the date text or
+            ' three) and "456" (next three). Both parts are cut after Trim, so leading spaces do
+            ' not shift them apart. CDate throws if the date text or
             ' fechavalidez is not a valid date.
-            TextBox1.Text = sentCompras.insertarAutoFactura(1, TextBox6.Tag, UsuCodigo, EmpCodigo, SucCodigo, TextBox2.Tag, TextBox3.Tag, TextBox4.Text, CDate(TextBox5.Text), TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TxtMoneda7.TxtMonedaBase, TxtMoneda8.TxtMonedaBase, TxtMoneda11.TxtMonedaBase, TxtMoneda12.TxtMonedaBase, TxtMoneda10.TxtMonedaBase, TextBox7.Tag, detCompra, detPaganza, IpMaquina, nro_concepto, fecha_conceto, des_constancia, nro_control, TextBox4.Text.Trim.Substring(3, 3), 0, TextBox4.Text.Substring(0, 3), txtSucursalCob.Tag, CDate(fechavalidez), serie)
+            TextBox1.Text = sentCompras.insertarAutoFactura(1, TextBox6.Tag, UsuCodigo, EmpCodigo, SucCodigo, TextBox2.Tag, TextBox3.Tag, TextBox4.Text, CDate(TextBox5.Text), TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TxtMoneda7.TxtMonedaBase, TxtMoneda8.TxtMonedaBase, TxtMoneda11.TxtMonedaBase, TxtMoneda12.TxtMonedaBase, TxtMoneda10.TxtMonedaBase, TextBox7.Tag, detCompra, detPaganza, IpMaquina, nro_concepto, fecha_conceto, des_constancia, nro_control, TextBox4.Text.Trim.Substring(3, 3), 0, TextBox4.Text.Trim.Substring(0, 3), txtSucursalCob.Tag, CDate(fechavalidez), serie)
             ' The insert returns the new code into TextBox1, and zero means nothing was stored. A
             ' failed insert exits before the reset, so the entered data stays for another try.
             If CDbl(TextBox1.Text) = 0 Then
@@ -144,6 +150,7 @@ Partial Public Class AutoFactura
 
             If sentCompras.Modificar(TextBox1.Text, TextBox6.Tag, UsuCodigo, EmpCodigo, SucCodigo, TextBox2.Tag, TextBox3.Tag, TextBox4.Text, CDate(TextBox5.Text), TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TxtMoneda7.TxtMonedaBase, TxtMoneda8.TxtMonedaBase, TxtMoneda11.TxtMonedaBase, TxtMoneda12.TxtMonedaBase, TxtMoneda10.TxtMonedaBase, TextBox7.Tag, detCompra, detPaganza, RadioButton1.Checked) = False Then
                 Mensaje("El registro no se ha modificado, vuelva a intentarlo")
+                Exit Sub
             Else
                 Mensaje("Registro modificado correctamente")
             End If
@@ -153,7 +160,7 @@ Partial Public Class AutoFactura
             Me.cmdGrabar.Text = ""
 
         End If
-        ' This reset runs after both modes, including a failed modification.
+        ' This reset runs after both modes, except when the save fails.
         detCompra.Clear()
         limpiarDetalle()
         limpiar()
