@@ -587,11 +587,12 @@ Partial Public Class AutoFactura
 
         Dim cuotas As Integer
         cuotas = detPaganza.Rows.Count
-        ' Both checks still run when there are no rows. Either failure sets CargarFormaPago to 2.
+        ' With no rows the handler stops after the first message. Either failure sets CargarFormaPago to 2.
         If detPaganza.Rows.Count = 0 Then
             Mensaje("El comprobante número " & TextBox4.Text & " no contiene cuotas a Pagar ")
             CargarFormaPago = 2
             NumericUpDown1.Focus()
+            Exit Sub
 
         End If
 
