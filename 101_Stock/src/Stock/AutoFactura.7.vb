@@ -48,11 +48,15 @@ Partial Public Class AutoFactura
                             ' as it was.
                             eliminacionExitosaLocal = Await Cancelacion.AnularComprobante(cdc, frmCancelacion.cbxMotivoSET.Text, CInt(frmCancelacion.cbxMotivoSET.SelectedValue), nroFactura, AutoFacturaDE.getDatosTabla())
                             If eliminacionExitosaLocal = False Then
+                                frmCancelacion.Dispose()
+                                msg1.Dispose()
                                 Exit Sub
                             Else
                                 frmCancelacion.Dispose()
                             End If
                         Else
+                            frmCancelacion.Dispose()
+                            msg1.Dispose()
                             Exit Sub
                         End If
                     End If
