@@ -249,7 +249,7 @@ Partial Public Class AutorizacionPresupuesto
         TxtMonedaTmp.Visible = False
         Panel1.Visible = False
         ' The quantity boxes use the configured number of quantity decimals.
-        TxtMoneda3.TxtMonedaDecimales = Principal.CANDECIMALESCANTIDAD
+        TxtMoneda26.TxtMonedaDecimales = Principal.CANDECIMALESCANTIDAD
         TxtMoneda8.TxtMonedaDecimales = Principal.CANDECIMALESCANTIDAD
     End Sub
     Private Function funFecha() As String
@@ -263,6 +263,7 @@ Partial Public Class AutorizacionPresupuesto
         Return fecha
     End Function
     Public Sub HabilitarBotones()
+        cmdBuscar.Enabled = True
         cmdPrimero.Enabled = True
         cmdAnterior.Enabled = True
         cmdSiguiente.Enabled = True
@@ -300,7 +301,7 @@ Partial Public Class AutorizacionPresupuesto
             TextBox3.Tag = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, Principal.EmpCodigo)
             Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, Principal.EmpCodigo)
         Else
-            Mensaje("No existe el tipo de comprobante " & TextBox3.Text & " previsto para este movimiento!!")
+            Mensaje("No existe el tipo de comprobante PED previsto para este movimiento!!")
             ' A Tag of 0 marks that no voucher type was found.
             TextBox3.Tag = 0
             TextBox3.Text = ""
