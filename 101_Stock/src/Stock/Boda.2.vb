@@ -14,7 +14,7 @@ Partial Public Class Boda
 #Region "Color"
     ''' <summary>
     ''' Refresh repaints the gradient with the new colour. Color1 and Color2 hold the colour names
-    ''' that _Closing writes to ElriVo.xml and Configuraciones reads back through Color.FromName.
+    ''' that _Closing writes to ElriVo.xml and Configuraciones reads back through Funcion.AColor.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Refresh()
@@ -73,10 +73,10 @@ Partial Public Class Boda
         For Each xmldelnode In xmlnode
             If xmldelnode.Name = "add" Then
                 If xmldelnode.Attributes.GetNamedItem("key").Value = Name.ToString & "Color1" Then
-                    TopLeftColor.Color = Color.FromName(xmldelnode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(xmldelnode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If xmldelnode.Attributes.GetNamedItem("key").Value = Name.ToString & "Color2" Then
-                    BottomRightColor.Color = Color.FromName(xmldelnode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(xmldelnode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -469,8 +469,8 @@ Partial Public Class Boda
 #Region "Cotización_Moneda"
     ''' <summary>
     ''' TextBox6 must be bound first. DecimalMoneda reads its Text (NUMMONEDA), and MonedaCotizacion
-    ''' reads its Tag (CODMONEDA). Any exception skips the remaining steps silently. The Finally
-    ''' still warns when no default currency was found.
+    ''' reads its Tag (CODMONEDA). Any exception skips the remaining steps and is reported once the
+    ''' currency is bound. The Finally still warns when no default currency was found.
     ''' </summary>
     Private Sub MonedaPredeterminada()
         Try
@@ -483,8 +483,8 @@ Partial Public Class Boda
             DecimalMoneda()
             DecimalCotizacion()
             MonedaCotizacion()
-        Catch
-
+        Catch ex As Exception
+            If TextBox6.Text <> "" Then Mensaje(ex.Message, WinPopup1)
         Finally
             If TextBox6.Text = "" Then Mensaje("No existe una moneda predeterminada, por favor ingrese una", WinPopup1)
         End Try
