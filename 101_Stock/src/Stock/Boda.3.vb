@@ -259,6 +259,8 @@ Partial Public Class Boda
                                                          TxtMoneda17.TxtMonedaBase, TextBox2.Tag, TextBox8.Tag, _
                                                          TextBox18.Text, TextBox13.Text, 0, TextBox11.Text, detBoda, intIVA, IpMaquina, TxtMoneda12.TxtMonedaBase) Then
 
+                NomArchivo = TextBox1.Text
+                NumFAc = TextBox3.Tag
                 Mensaje("Registro grabado correctamente")
             Else
                 Mensaje("El registro no se ha grabado. Vuelva a intentarlo.")
@@ -293,7 +295,7 @@ Partial Public Class Boda
             HabilitarBotones()
             cmdNuevo.Focus()
             CargarDatos = True
-            If cmdGrabar.Text = "&Grabar Mod." Then
+            If cmdGrabar.Text = "&GrabarMod." Then
                 cmdGrabar.Text = "&Grabar"
                 Linea = 0
                 EstadoDetalle = 0
