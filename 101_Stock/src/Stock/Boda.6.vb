@@ -195,7 +195,7 @@ Partial Public Class Boda
                 Else
                     PrecioSinIva = CDec(TxtMoneda4.Text)
                     If MsgBox("Para ingresar un Descuento necesita autorización del Administrador", MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "Venta") = MsgBoxResult.Ok Then
-                        Dim frm As New AccesoAdministrador()
+                        Using frm As New AccesoAdministrador()
                         frm.ShowDialog()
                         If frm.NivelDevuelto = 1 Then
                             Mensaje("Descuento concedido", WinPopup1)
@@ -205,6 +205,7 @@ Partial Public Class Boda
                             TextBox9.Focus()
                             Exit Sub
                         End If
+                        End Using
                     Else
                         Mensaje("Descuento cancelado", WinPopup1)
                         limpiarDetalle()
@@ -219,6 +220,7 @@ Partial Public Class Boda
                         Mensaje("El precio ingresado no puede ser menor al precio de lista", WinPopup1)
                         TxtMoneda4.TextoSQL(precioventalista)
                         TxtMoneda4.Focus()
+                        Precio = precioventalista
                     End If
                 End If
 
