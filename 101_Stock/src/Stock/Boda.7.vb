@@ -479,7 +479,13 @@ Partial Public Class Boda
                 MakeTotales()
                 ' Currency can be changed again only when no lines remain.
                 If detBoda.Rows.Count = 0 Then TextBox6.Enabled = True Else TextBox6.Enabled = False
+                If detBoda.Rows.Count = 0 Then
+                    TextBox6.ReadOnly = False
+                    TxtMoneda1.ReadOnly = False
+                End If
             Else
+                Linea = 0
+                EstadoDetalle = 0
                 dgDetalle.UnSelect(dgDetalle.CurrentRowIndex)
                 TextBox9.Focus()
             End If
@@ -488,6 +494,9 @@ Partial Public Class Boda
             Resp = MsgBox("¿Desea eliminar todo el detalle?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Venta")
             If Resp = MsgBoxResult.Yes Then
                 detBoda.Rows.Clear()
+                TextBox6.Enabled = True
+                TextBox6.ReadOnly = False
+                TxtMoneda1.ReadOnly = False
                 dgDetalle.TableStyles.Clear()
                 dgDetalle.DataSource = Nothing
                 TextBox2.Focus()
