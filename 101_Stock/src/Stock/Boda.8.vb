@@ -366,7 +366,7 @@ Partial Public Class Boda
     Private Sub Fecha2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Fecha2.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         If KeyAscii = 13 Then TextBox2.Focus()
-        If KeyAscii = 42 Then Mensaje(Fecha1.Mensaje, WinPopup1) : e.Handled = True
+        If KeyAscii = 42 Then Mensaje(Fecha2.Mensaje, WinPopup1) : e.Handled = True
         If KeyAscii = 0 Then e.Handled = True
     End Sub
 
