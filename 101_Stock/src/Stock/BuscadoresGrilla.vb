@@ -80,7 +80,7 @@ Partial Public Class BuscadoresGrilla
 
     ''' <summary>
     ''' Color1 and Color2 are set only here and are what Closing writes back. Color.Name gives a hex
-    ''' string for colours without a known name, and FromName does not read it back as that colour.
+    ''' string for colours without a known name, which Funcion.AColor reads back as that colour.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles BottomRightColor.ColorChanged, TopLeftColor.ColorChanged
         Me.Refresh()
@@ -147,10 +147,10 @@ Partial Public Class BuscadoresGrilla
 
                 'CODIGO DE COLOR
                 If nodo.Attributes.GetNamedItem("key").Value = "BuscarCodigoColor1" Then
-                    Me.TopLeftColor.Color = System.Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "BuscarCodigoColor2" Then
-                    Me.BottomRightColor.Color = System.Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
