@@ -513,7 +513,7 @@ Partial Public Class BuscadoresGrilla_Vital2
 
     Private Sub TxtBuscar_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtBuscar.KeyPress
         Dim tecla As Short = Asc(e.KeyChar)
-        If Not (condicion And (tecla = Keys.Back Or tecla = Keys.Delete) = True And _
+        If Not (condicion And (tecla = Keys.Back Or tecla = 127) = True And _
             dtResultado.DefaultView.Count = RegistroTotalCargado) Then
             condicion = False
         End If
@@ -652,6 +652,7 @@ Partial Public Class BuscadoresGrilla_Vital2
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If dgResultado.CurrentRowIndex < 0 Then Exit Sub
 
         Dim fArticulo As New FichaArticulo
         With fArticulo
