@@ -230,9 +230,9 @@ Partial Public Class BuscarCod
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         ' Changes in color trigger the repainting of the background
         Me.Refresh()
-        ' Color.Name gives the known colour name, which Configuraciones turns back into a colour
-        ' with Color.FromName. These two calls must stay paired for the saved colours to
-        ' round-trip.
+        ' Color.Name gives the known colour name, or the ARGB value in hex for other colours,
+        ' which Configuraciones turns back into a colour with Funcion.AColor. These two calls
+        ' must stay paired for the saved colours to round-trip.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -302,11 +302,11 @@ Partial Public Class BuscarCod
                     End If
 
                 End If
-                If xmlNode.Attributes.GetNamedItem("key").Value = "BuscarCodigoColor1" Then
-                    Me.TopLeftColor.Color = System.Drawing.Color.FromName(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
+                If xmlNode.Attributes.GetNamedItem("key").Value = "BuscarCodColor1" Then
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If xmlNode.Attributes.GetNamedItem("key").Value = "BuscarCodigoColor2" Then
-                    Me.BottomRightColor.Color = System.Drawing.Color.FromName(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
+                If xmlNode.Attributes.GetNamedItem("key").Value = "BuscarCodColor2" Then
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
