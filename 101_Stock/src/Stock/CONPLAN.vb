@@ -187,6 +187,7 @@ Partial Public Class ConPlan
             TextBox1.DataBindings.Clear()
             TextBox2.DataBindings.Clear()
             TextBox3.DataBindings.Clear()
+            TextBox4.DataBindings.Clear()
 
             Limpiar()
 
@@ -281,6 +282,8 @@ Partial Public Class ConPlan
                                                   Me.TextBox1.Text.Trim, _
                                                   "#LINEA")
 
+            TextBox4.Text = temp_CuentaContable
+
             ' Insertar returns the new key, and 0 means nothing was inserted.
             If temp_CuentaContable <> 0 Then
                 Mensaje("Registro grabado correctamente")
@@ -344,6 +347,8 @@ Partial Public Class ConPlan
     End Sub
 
     Sub Eliminar()
+
+        If TxtConta1.Cuenta = 0 Then Exit Sub
 
         Dim frm As New frmMensaje
 
@@ -946,7 +951,7 @@ Partial Public Class ConPlan
         SaveFileDialog1.Filter = _
         "Archivos de PrivaLor (*.gr)|*.gr"
 
-        SaveFileDialog1.ShowDialog()
+        If SaveFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         If SaveFileDialog1.FileName <> "" Then
 
