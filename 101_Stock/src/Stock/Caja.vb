@@ -383,6 +383,7 @@ Partial Public Class Caja
         CargarDatos = True
         If cmdGrabar.Text = "&Grabar Mod." Then
             cmdGrabar.Text = "&Grabar"
+            AsignarDataBindsBuscar(CLng(Val(TextBox4.Text)))
         Else
             Limpiar()
             VerificarDatos()
