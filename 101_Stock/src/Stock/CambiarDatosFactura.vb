@@ -19,7 +19,7 @@ Partial Public Class CambiarDatosFactura
     End Sub
 
     ''' <summary>
-    ''' Colour names are stored so that _Closing can write them back. Color.FromName in
+    ''' Colour names are stored so that _Closing can write them back. Funcion.AColor in
     ''' Configuraciones reads them again on the next load.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
@@ -125,11 +125,11 @@ Partial Public Class CambiarDatosFactura
                 End If
 
                 If xn.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    Me.TopLeftColor.Color = Color.FromName(xn.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(xn.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
                 If xn.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    Me.BottomRightColor.Color = Color.FromName(xn.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(xn.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
@@ -302,8 +302,8 @@ Partial Public Class CambiarDatosFactura
             ' Campo_clave_tablas = "0" means the search closed without a selection, so the fields
             ' keep their previous values.
             If Campo_clave_tablas <> "0" Then
-                TextBox4.Tag = Val(Campo_clave_tablas)
                 TextBox4.Text = Campo_numero_tablas
+                TextBox4.Tag = Val(Campo_clave_tablas)
             End If
             e.Handled = True
         End If
@@ -419,8 +419,10 @@ Partial Public Class CambiarDatosFactura
         Limpiar()
     End Sub
 
-    Private Sub TextBox4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox4.TextChanged
-
+    Private Sub TextBox4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox4.TextChanged, TextBox3.TextChanged
+        If CType(sender, Control).Focused Then
+            TextBox4.Tag = 0
+        End If
     End Sub
 End Class
 End Namespace
