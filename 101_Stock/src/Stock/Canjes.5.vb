@@ -309,6 +309,16 @@ Partial Public Class Canjes
             TextBox11.DataBindings.Add(New Binding("Tag", dtDescripcion, "CODPROVEEDOR"))
             TextBox11.DataBindings.Add(New Binding("Text", dtDescripcion, "NUMPROVEEDOR"))
             Label23.DataBindings.Add(New Binding("Text", dtDescripcion, "APELLIDO"))
+            TextBox10.DataBindings.Add(New Binding("Tag", dtDescripcion, "CODTRANSFERENCIA"))
+            TextBox10.DataBindings.Add(New Binding("Text", dtDescripcion, "NUMTRANSFERENCIA"))
+            Label21.DataBindings.Add(New Binding("Text", dtDescripcion, "SUCTRANSFERENCIA"))
+            TextBox12.DataBindings.Add(New Binding("Text", dtDescripcion, "NROLEVANTE"))
+            TextBox13.DataBindings.Add(New Binding("Text", dtDescripcion, "ESTADOCANJE"))
+            If CDbl(TextBox13.Text) = 0 Then
+                CheckBox1.Checked = False
+            Else
+                CheckBox1.Checked = True
+            End If
             DecimalMonedas()
             TxtMoneda1.DataBindings.Add(New Binding("Text", dtDescripcion, "COTIZACION1"))
             TxtMoneda2.DataBindings.Add(New Binding("Text", dtDescripcion, "COTIZACION2"))
