@@ -27,7 +27,11 @@ Partial Public Class Canjes
                     TextBox10.Focus()
                 End If
 
-                ' This runs after both checks, including when a rejection above has just cleared
+                If TextBox10.Text = "" Then
+                    TextBox12.Text = ""
+                    Exit Sub
+                End If
+                ' This runs after both checks, only when no rejection above has cleared
                 ' the number.
                 TextBox10.Tag = Principal.funcion.ExecuteScalar("SELECT CODTRANSFERENCIA FROM TRANFERENCIA WHERE NUMTRANSFERENCIA = '" & Replace(TextBox10.Text, "'", "''") & _
                     "' AND CODCOMPROBANTE = 95 /*AND CODPROVEEDOR = " & TextBox11.Tag & "*/ ")
@@ -151,6 +155,7 @@ Partial Public Class Canjes
         If TextBox14.Text = "" Then
             Principal.Mensaje("Ingrese un Tipo de Comprobante", WinPopup1)
             TextBox14.Focus()
+            e.Handled = True
         Else
             If InStr(StringCadena, Chr(TeclaPresionada)) = 0 Then
                 TeclaPresionada = 0
@@ -334,6 +339,7 @@ Partial Public Class Canjes
         If TextBox14.Text = "" Then
             Principal.Mensaje("Ingrese un Tipo de Comprobante", WinPopup1)
             TextBox14.Focus()
+            e.Handled = True
         Else
             If InStr(StringCadena, Chr(TeclaPresionada)) = 0 Then
                 TeclaPresionada = 0
@@ -428,7 +434,7 @@ Partial Public Class Canjes
             CargarLineaOrdenCompra()
             Exit Sub
         Catch ex As Exception
-            MsgBox(e.ToString)
+            MsgBox(ex.Message)
             Exit Sub
         Finally
         End Try
