@@ -126,6 +126,8 @@ Partial Public Class CargaUbicacion
         End If
       End If
     Next
+    color1 = TopLeftColor.Color.Name.ToString
+    color2 = BottomRightColor.Color.Name.ToString
   End Sub
 
   Private Sub _Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
@@ -862,6 +864,7 @@ Partial Public Class CargaUbicacion
         Label5.Text = ""
         Label20.Text = ""
         TxtMoneda1.Text = ""
+        TextBox10.Tag = ""
     End Sub
 
     Public Sub NuevaUbicacion()
