@@ -65,7 +65,7 @@ Partial Public Class CargaUbicacionProducto
 
     ''' <summary>
     ''' Refresh repaints the gradient. The colour's Name is what _Closing writes to the settings
-    ''' file and what Configuraciones reads back with Color.FromName.
+    ''' file and what Configuraciones reads back.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
@@ -123,11 +123,11 @@ Partial Public Class CargaUbicacionProducto
         For Each node As XmlNode In doc("configuration")("Usuario")
             If node.Name = "add" Then
                 If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    TopLeftColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
                 If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    BottomRightColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
 
@@ -699,11 +699,11 @@ Partial Public Class CargaUbicacionProducto
                     Next
                 End If
                 ' Suppose the product in codProductoSiguiente is found at row index 2. The loop
-                ' stops with f = 3, so row 3, the one after it, is selected. If no row matches,
+                ' stops with f = 3, so row index f - 1 = 2 is selected. If no row matches,
                 ' xpos stays 0 and the grid keeps its default cursor.
                 Dim j As Integer
                 If xpos = 1 Then
-                    j = f
+                    j = f - 1
                     Dim aCurrentCell As New DataGridCell(j, 1)
                     dGPrecio.Select(j)
                     dGPrecio.CurrentCell = aCurrentCell
