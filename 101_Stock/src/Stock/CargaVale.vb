@@ -341,10 +341,12 @@ Partial Public Class CargaVale
         AsignarDataBinds()
     End Sub
     Private Sub Buscar()
-        MdBuscador.Buscar_Tabla("PRODUCTOS", "DESPRODUCTO", "CODPRODUCTO", "CODIGOBARRA", "Buscar Productos", "", "", "", "CODIGOORIGINAL", "Código Original", "CONVERT(VARCHAR, FECHAINGRESO, 103)", "Ingreso", "", "", "", "", "")
+        MdBuscador.Buscar_Tabla("DONACION D", "(SELECT RTRIM(P.APELLIDO) + ' ' + RTRIM(P.NOMBRE) FROM PROVEEDOR P WHERE CODPROVEEDOR = D.CODPROVEEDOR)", "CODDONACION", "NUMDONACION", "Buscar DONACION", "D.FECHAVCTO > GETDATE() AND D.CODEMPRESA =", "", "", "CONVERT(VARCHAR, FECHAVCTO, 103)", "FECHAVENCIMIENTO", "CONVERT(VARCHAR, FECHAEMISION, 103)", "FECHAEMISION", "", "", "", "", "")
         If Not Campo_clave_tablas = 0 Then
 
-            TextBox1.Tag = Campo_clave_tablas
+            TextBox3.Tag = Campo_clave_tablas
+            TextBox3.Text = Campo_numero_tablas
+            Label20.Text = Campo_descripcion_tablas
 
             AsignarDataBindsBuscar(Campo_clave_tablas)
             TextBox5.Tag = SucCodigo
@@ -458,7 +460,9 @@ Partial Public Class CargaVale
         TextBox5.DataBindings.Add(New Binding("Text", dtDescripcion, "NUMSUCURSAL"))
         TextBox2.DataBindings.Add(New Binding("Tag", dtDescripcion, "LINEA"))
 
-        TextBox2.Tag = dtDescripcion.Rows(0).Item("LINEA")
+        If dtDescripcion.Rows.Count > 0 Then
+            TextBox2.Tag = dtDescripcion.Rows(0).Item("LINEA")
+        End If
 
         Label13.DataBindings.Add(New Binding("Text", dtDescripcion, "DESSUCURSAL"))
         Fecha1.DataBindings.Add(New Binding("Text", dtDescripcion, "INICIOVALIDEZ"))
@@ -1049,7 +1053,7 @@ Partial Public Class CargaVale
     End Sub
     Public Sub EliminarPrecio()
         Dim lineaanro As String
-        If MsgBox("¿Esta Seguro de Eliminar la Asignacion? " & TextBox6.Text & " de la trabajadora " & TextBox6.Text, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Asignacion de Vales") = MsgBoxResult.Yes Then
+        If MsgBox("¿Esta Seguro de Eliminar la Asignacion? " & Label2.Text & " de la trabajadora " & Label3.Text, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Asignacion de Vales") = MsgBoxResult.Yes Then
 
             If TxtMoneda1.Text = "" Then
                 Mensaje("No ha elegido un Vale a eliminar", Nothing)
