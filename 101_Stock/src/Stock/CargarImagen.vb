@@ -57,7 +57,7 @@ Partial Public Class CargarImagen
             Direccion = FolderBrowserDialog1.SelectedPath
         End If
 
-        If TextBox1.Text Is Nothing Then
+        If TextBox1.Text = "" Then
             Mensaje("No ha Seleccionado directorio Válido para la Carga de Imagenes")
         End If
 
@@ -106,13 +106,19 @@ Partial Public Class CargarImagen
             Mensaje("No ha Seleccionado directorio Válido para la Carga de Imagenes")
         Else
             Archivo = Directory.GetFiles(Direccion)
-            Dim foto As Image
+            Dim foto As String
             For Each foto In Archivo
-                PictureBox1.Image = foto
-                PictureBox1.Tag = SentCompra.ImageToByteArray(foto)
-                Nombre = Archivo.ToString
+                MostrarImagen(foto)
+                PictureBox1.Tag = SentCompra.ImageToByteArray(PictureBox1.Image)
+                Nombre = Path.GetFileName(foto)
             Next
         End If
+    End Sub
+
+    Private Sub MostrarImagen(ByVal ruta As String)
+        Dim anterior As Image = PictureBox1.Image
+        PictureBox1.Image = Image.FromFile(ruta)
+        If anterior IsNot Nothing Then anterior.Dispose()
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
@@ -158,7 +164,7 @@ Partial Public Class CargarImagen
             FechaCreacion = f.CreationTime
             FechaModificacion = f.LastWriteTime
 
-            PictureBox1.Image = Image.FromFile(f.FullName)
+            MostrarImagen(f.FullName)
             ' The hidden PictureBox only carries each image and its byte array, and the bytes in
             ' Tag go into the "Imagen" column.
             PictureBox1.Tag = SentCompra.ImageToByteArray(PictureBox1.Image)
@@ -179,7 +185,7 @@ Partial Public Class CargarImagen
             FechaCreacion = f.CreationTime
             FechaModificacion = f.LastWriteTime
 
-            PictureBox1.Image = Image.FromFile(f.FullName)
+            MostrarImagen(f.FullName)
             PictureBox1.Tag = SentCompra.ImageToByteArray(PictureBox1.Image)
 
             Row = dtImagen.NewRow()
@@ -198,7 +204,7 @@ Partial Public Class CargarImagen
             FechaCreacion = f.CreationTime
             FechaModificacion = f.LastWriteTime
 
-            PictureBox1.Image = Image.FromFile(f.FullName)
+            MostrarImagen(f.FullName)
             PictureBox1.Tag = SentCompra.ImageToByteArray(PictureBox1.Image)
 
             Row = dtImagen.NewRow()
