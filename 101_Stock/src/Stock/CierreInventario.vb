@@ -224,6 +224,12 @@ Partial Public Class CierreInventario
 
     Sub Cerrar()
 
+        If Not IsDate(TextBox4.Text) Then
+            Mensaje("No ha ingresado una fecha correcta")
+            TextBox4.Focus()
+            Exit Sub
+        End If
+
         ' TextBox13 holds the close type: 1 for general, 0 for partial. The radio buttons keep it
         ' in step, and RadioButton1 starts checked, so general is the default.
         If TextBox13.Text = 1 Then
