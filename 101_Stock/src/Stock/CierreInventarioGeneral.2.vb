@@ -119,10 +119,10 @@ Public Class CierreInventarioGeneral
                 If (nodo_configuration.Attributes.GetNamedItem("key").Value = "CierreInventarioGeneralColor1") Then
                     ' Setting the colour raises ColorChanged, which copies the colour name into
                     ' Color1 or Color2.
-                    TopLeftColor.Color = System.Drawing.Color.FromName(nodo_configuration.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo_configuration.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If (nodo_configuration.Attributes.GetNamedItem("key").Value = "CierreInventarioGeneralColor2") Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(nodo_configuration.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo_configuration.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -274,7 +274,8 @@ Public Class CierreInventarioGeneral
             opc.ShowDialog()
             If opc.DialogResult = DialogResult.OK Then
                 Dim param As parametros = opc.ResultadoBusqueda
-                TextBox2.Text = param.CodBuscar
+                TextBox2.Tag = param.CodBuscar
+                TextBox2.Text = param.NumBuscar
                 Label5.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", param.CodBuscar, EmpCodigo)
             End If
             opc.Dispose()
@@ -337,6 +338,8 @@ Public Class CierreInventarioGeneral
             If Not IsDate(TextBox4.Text) Then
                 Mensaje("No ha ingresado una fecha correcta")
                 TextBox4.Focus()
+            Else
+                MonedaCotizacion()
             End If
         End If
     End Sub
