@@ -125,9 +125,11 @@ Partial Public Class CierreInventarioGeneralConAjustes
                 End If
                 If miNodo.Attributes.GetNamedItem("key").Value = "CierreInventarioGeneralColor1" Then
                     TopLeftColor.Color = System.Drawing.Color.FromName(miNodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Color1 = TopLeftColor.Color.Name.ToString
                 End If
                 If miNodo.Attributes.GetNamedItem("key").Value = "CierreInventarioGeneralColor2" Then
                     BottomRightColor.Color = System.Drawing.Color.FromName(miNodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Color2 = BottomRightColor.Color.Name.ToString
                 End If
 
             End If
