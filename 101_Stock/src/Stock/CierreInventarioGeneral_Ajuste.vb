@@ -28,8 +28,7 @@ Partial Public Class CierreInventarioGeneral_Ajuste
         ' Refresh repaints the gradient with the newly picked colour.
         Me.Refresh()
         ' Color.Name gives a known colour name such as SteelBlue, or hexadecimal ARGB digits for
-        ' other colours. On load the name goes back through Color.FromName, which only resolves
-        ' known names.
+        ' other colours. On load Funcion.AColor turns either form back into a colour.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -141,10 +140,10 @@ Partial Public Class CierreInventarioGeneral_Ajuste
                 End If
 
                 If (Nodo.Attributes.GetNamedItem("key").Value = "CierreInventarioGeneralColor1") Then
-                    TopLeftColor.Color = Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(Nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If (Nodo.Attributes.GetNamedItem("key").Value = "CierreInventarioGeneralColor2") Then
-                    BottomRightColor.Color = Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(Nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next Nodo
@@ -270,8 +269,8 @@ Partial Public Class CierreInventarioGeneral_Ajuste
         End Try
     End Sub
     ''' <summary>
-    ''' This is only ever called from MonedaPredeterminada at load. Editing the date in TextBox4
-    ''' afterwards does not reload the rates.
+    ''' This is called from MonedaPredeterminada at load and again before the close with
+    ''' adjustments, so the rates follow the date in TextBox4.
     ''' </summary>
     Private Sub MonedaCotizacion()
         'Funcion que carga el tipo de cambio
@@ -466,6 +465,8 @@ Partial Public Class CierreInventarioGeneral_Ajuste
         ' Concept 1 is passed as CodConceptoS and concept 2 as CodConceptoE, so swapping these
         ' arguments swaps the two concepts.
         CodConceptoE = sentFuncion.Validar_Tabla("CODCONCEPTO", "CONCEPTO", "NUMCONCEPTO", "2", CStr(EmpCodigo))
+
+        MonedaCotizacion()
 
         ' The rates go through TxtMonedaBase, not Text. SucCodigo is the session branch, while
         ' TextBox2.Tag is the branch being closed.
