@@ -23,8 +23,8 @@ Partial Public Class CierreInventarioParcial
     End Sub
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
-        ' Color.Name is stored so Color.FromName can restore it in Configuraciones on the next
-        ' load.
+        ' Color.Name is stored so Configuraciones can restore it on the next load, by name or from
+        ' its hex value for a custom colour.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -113,10 +113,10 @@ Partial Public Class CierreInventarioParcial
                     End If
                 End If
                 If node.Attributes.GetNamedItem("key").Value = "CierreInventarioGeneralColor1" Then
-                    Me.TopLeftColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If node.Attributes.GetNamedItem("key").Value = "CierreInventarioGeneralColor2" Then
-                    Me.BottomRightColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -300,6 +300,7 @@ Partial Public Class CierreInventarioParcial
         Dim concepto_ajuste_entrada As Long = sentFuncion.Validar_Tabla("CODCONCEPTO", "CONCEPTO", "NUMCONCEPTO", "1", EmpCodigo)
         Dim concepto_ajuste_salida As Long = sentFuncion.Validar_Tabla("CODCONCEPTO", "CONCEPTO", "NUMCONCEPTO", "2", EmpCodigo)
 
+        If CodMoneda > 0 Then MonedaCotizacion()
         ' Passes the codes held in the Tags, not the numbers typed, with the bounds in from/to
         ' order for family, line and garment type. The two rates come from the hidden TxtMoneda
         ' boxes.
@@ -379,9 +380,8 @@ Partial Public Class CierreInventarioParcial
     Private Sub MonedaCotizacion()
         Try
             Dim DTSMoneda1 As New DataSet
-            ' The rates are looked up for the date in TextBox4 at this moment. This runs only from
-            ' the Load handler, so editing the date later does not refresh the rates that Cerrar
-            ' sends.
+            ' The rates are looked up for the date in TextBox4 at this moment. This runs from the
+            ' Load handler and again from Cerrar, so the rates sent match the close date.
             DTSMoneda1 = sentFuncion.Moneda_Cotizacion(EmpCodigo, CodMoneda, TextBox4.Text)
             TxtMoneda1.DataBindings.Clear()
             TxtMoneda2.DataBindings.Clear()
