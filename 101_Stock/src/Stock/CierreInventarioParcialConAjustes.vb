@@ -326,7 +326,7 @@ Partial Public Class CierreInventarioParcialConAjustes
         Dim Moneda1, Moneda2 As Long
         TipoComprobanteCierre = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", "AJIP", Principal.EmpCodigo, True)
         ConceptoCierreEntrada = sentFuncion.Validar_Tabla("CODCONCEPTO", "CONCEPTO", "NUMCONCEPTO", "001", Principal.EmpCodigo, True)
-        ConceptoCierreSalida = sentFuncion.Validar_Tabla("CODCONCEPTO", "CONCEPTO", "NUMCONCEPTO", "001", Principal.EmpCodigo, True)
+        ConceptoCierreSalida = sentFuncion.Validar_Tabla("CODCONCEPTO", "CONCEPTO", "NUMCONCEPTO", "002", Principal.EmpCodigo, True)
         ' Both currency codes come from the company's CONFIGURACION row.
         Moneda1 = sentFuncion.Validar_Tabla_Sin_Empresa("MONEDA1", "CONFIGURACION", "CODEMPRESA", Principal.EmpCodigo)
         Moneda2 = sentFuncion.Validar_Tabla_Sin_Empresa("MONEDA2", "CONFIGURACION", "CODEMPRESA", Principal.EmpCodigo)
