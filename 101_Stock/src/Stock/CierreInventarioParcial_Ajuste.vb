@@ -270,7 +270,7 @@ Partial Public Class CierreInventarioParcial_Ajuste
         TxtMoneda1.Visible = False
         TxtMoneda2.Visible = False
         ' Must follow the date assignment, because the rate is looked up for the date in TextBox4.
-        ' It runs only here, so editing the date later does not reload the rate.
+        ' It runs again when a valid date is entered in TextBox4.
         MonedaPredeterminada()
 
         cmdCierre.Focus()
@@ -367,6 +367,8 @@ Partial Public Class CierreInventarioParcial_Ajuste
             If Not IsDate(TextBox4.Text) Then
                 Mensaje("No ha ingresado una fecha correcta")
                 TextBox4.Focus()
+            Else
+                MonedaPredeterminada()
             End If
         End If
     End Sub
