@@ -376,7 +376,7 @@ Partial Public Class CierreTicket
                     TextBox2.Text = ""
                     Label9.Text = ""
                 Finally
-                    If TextBox4.Text = "" Then
+                    If TextBox2.Text = "" Then
                         Mensaje("Este comprobante no tiene un rango de número asignado")
                         nomImpresora = ""
                         TextBox4.Tag = 0
