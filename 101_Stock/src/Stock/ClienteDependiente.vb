@@ -300,7 +300,7 @@ Partial Public Class ClienteDependiente
         ' sets and resets to 0 when the number is unknown.
         If TextBox3.Text = "" Then
             Mensaje("Ingrese un Cliente titular")
-            Me.TextBox2.Focus()
+            Me.TextBox3.Focus()
             Exit Sub
         End If
         ' The button caption doubles as the mode flag. "&Grabar" means insert and "&Grabar Mod."
@@ -364,7 +364,7 @@ Partial Public Class ClienteDependiente
         obj.lblMensaje.Text = "¿Está seguro de eliminar este registro?"
         obj.ShowDialog()
         If obj.DialogResult = Windows.Forms.DialogResult.Yes Then
-            If sentClienteDependiente.Eliminar(Val(TextBox1.Tag), TextBox1.Text, TextBox2.Text, "Lista de Precios", UsuCodigo, EmpCodigo) Then
+            If sentClienteDependiente.Eliminar(Val(TextBox1.Tag), TextBox1.Text, TextBox2.Text, TextBox5.Text, UsuCodigo, EmpCodigo) Then
                 Call Limpiar()
                 CargarDatos = True
                 Call VerificarDatos()
@@ -551,7 +551,7 @@ Partial Public Class ClienteDependiente
     Private Sub TextBox3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox3.KeyDown
         Select Case e.KeyCode
             Case System.Windows.Forms.Keys.Up
-                TextBox2.Focus()
+                TextBox5.Focus()
                 e.Handled = True
             Case System.Windows.Forms.Keys.Down
                 cmdGrabar.Focus()
