@@ -334,15 +334,15 @@ Partial Public Class ClienteMostrador
             Else
                 Dim CodFecha As String
 
-                ' Each lookup failure is swallowed. The field keeps its previous value, Nothing on
-                ' the first save, and the save still goes ahead.
+                ' A lookup failure shows its message and stops the save.
                 Try
                     codZona = sentFuncion.Validar_Tabla("CODZONA", "SUCURSAL", "CODSUCURSAL", SucCodigo, EmpCodigo)
                     codVendedor = sentFuncion.Validar_Tabla("CODVENDEDOR", "VENDEDOR", "NUMVENDEDOR", "1", EmpCodigo)
                     codCobrador = sentFuncion.Validar_Tabla("CODCOBRADOR", "COBRADOR", "NUMCOBRADOR", "1", EmpCodigo)
                     codTipoCliente = sentFuncion.Validar_Tabla("CODTIPOCLIENTE", "TIPOCLIENTE", "NUMTIPOCLIENTE", "2", EmpCodigo)
                 Catch ex As Exception
-
+                    Mensaje(ex.Message)
+                    Exit Sub
                 End Try
 
                 ' ToShortDateString follows the current culture, so the stored text depends on the
@@ -475,6 +475,7 @@ Partial Public Class ClienteMostrador
                 Me.lblPlanCuenta.Text = sentFuncion.Descripcion_Tabla("RTRIM(NOMBRE)+'  '+RTRIM(APELLIDO)", "CLIENTES", "CODCLIENTE", MdBuscador.Campo_clave_tablas, EmpCodigo)
             End If
             Codigo_Tecla = 0
+            e.Handled = True
         End If
 
     End Sub
@@ -764,7 +765,7 @@ Partial Public Class ClienteMostrador
 
                 Me.txtRUC.Focus()
             Case Keys.Down
-                Me.txtNumCliente.Focus()
+                Me.txtCelular.Focus()
 
 
         End Select
