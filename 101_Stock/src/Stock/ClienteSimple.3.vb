@@ -128,13 +128,17 @@ Partial Public Class ClienteSimple
             Label69.Text = Fecha2.Text
             Label71.Text = Fecha1.Text
         End If
-        ' Any exception from either call is caught and dropped with no message. If cargadetalle
-        ' throws, cargardatosctacte is not reached.
+        ' An exception from cargadetalle is dropped with no message; one from cargardatosctacte
+        ' is shown. If cargadetalle throws, cargardatosctacte still runs.
         Try
             cargadetalle()
-            cargardatosctacte()
         Catch ex As Exception
 
+        End Try
+        Try
+            cargardatosctacte()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
         ' Same call as at the start of the method, run once all values and summary copies are in
         ' place. The next load therefore begins from the same state.
@@ -447,7 +451,7 @@ Partial Public Class ClienteSimple
                 TextBox4.Focus()
             End If
             If Keyascii = 42 Then
-                Principal.Mensaje(Fecha1.Mensaje, Nothing)
+                Principal.Mensaje(Fecha2.Mensaje, Nothing)
             End If
         End If
         If Keyascii = 0 Then
