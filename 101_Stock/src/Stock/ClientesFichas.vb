@@ -363,7 +363,7 @@ Partial Public Class ClientesFichas
                 TextBox3.Focus()
             End If
             If KeyAscii = 42 Then
-                Buscar_Tabla("CLIENTES", "RTRIM(APELLIDO) + RTRIM(NOMBRE)", "CODCLIENTE", "NUMCLIENTE", "Buscar Clientes", "", "", "", "", "", "", "", "", "", "", "", "")
+                Buscar_Tabla("CLIENTES", "RTRIM(APELLIDO) + ' ' + RTRIM(NOMBRE)", "CODCLIENTE", "NUMCLIENTE", "Buscar Clientes", "", "", "", "", "", "", "", "", "", "", "", "")
                 If Not Campo_clave_tablas = 0 Then
                     TextBox1.Tag = Campo_clave_tablas
                     TextBox1.Text = Campo_numero_tablas
