@@ -31,12 +31,14 @@ Partial Public Class Cobro
             End If
 
             If Moneda = TextBox6.Text Then
-                TxtMoneda32.Text = Math.Round(diferencia, canDecimalesFormaPago)
+                TxtMoneda32.Text = Math.Round(diferencia, canDecimalesFormaCobro)
             Else
+                If TxtMoneda1.Text.Trim = "" OrElse TxtMoneda36.Text.Trim = "" Then Exit Sub
+                If CDec(TxtMoneda36.Text) = 0 Then Exit Sub
                 aux = CDec(TxtMoneda1.Text)
                 importeAuxiliar = diferencia * aux
                 aux = CDec(TxtMoneda36.Text)
-                TxtMoneda32.Text = Math.Round(importeAuxiliar / aux, canDecimalesFormaPago)
+                TxtMoneda32.Text = Math.Round(importeAuxiliar / aux, canDecimalesFormaCobro)
             End If
             TxtMoneda32.TextoSQL(TxtMoneda32.Text)
         End If
