@@ -184,7 +184,7 @@ Partial Public Class Cobro
                         canDecimalesRedondeoFormaPago = CANDECIMALESIMPORTE
                     End If
 
-                    importeIngresado = importeIngresado + Math.Round(importeAuxiliar / aux, canDecimalesRedondeoFormaPago)
+                    importeIngresado = importeIngresado + Math.Round(importeAuxiliar / TxtMoneda1.Text, canDecimalesRedondeoFormaPago)
                 End If
 
 
@@ -311,11 +311,11 @@ Partial Public Class Cobro
         Else
             Dim linea As Integer
             Dim Row As DataRow
-            ' LIN is 1-based and the new row is appended last, so its index is linea - 1. With 2
-            ' rows, LIN = 3 and the index is 2.
+            ' The new row is appended last, so its index is linea - 1. With 2
+            ' rows, linea = 3 and the index is 2. LIN is one above the highest LIN in the table.
             linea = dtFormaCobro.Rows.Count + 1
             Row = dtFormaCobro.NewRow
-            Row("Lin") = linea
+            Row("Lin") = SiguienteLin()
             dtFormaCobro.Rows.Add(Row)
             dtFormaCobro.Rows(linea - 1)("CODTIPOPAGO") = CodTipoPago
             dtFormaCobro.Rows(linea - 1)("NUMTIPOPAGO") = TipoPago
@@ -328,6 +328,12 @@ Partial Public Class Cobro
         End If
 
     End Sub
+
+    Private Function SiguienteLin() As Long
+        Dim maximo As Object = dtFormaCobro.Compute("MAX(LIN)", "")
+        If IsDBNull(maximo) Then Return 1
+        Return CLng(maximo) + 1
+    End Function
 
     Private Sub CargarLineaFormaCobro()
         TextBox5.Focus()
@@ -342,7 +348,7 @@ Partial Public Class Cobro
             If MsgBox("¿Está seguro de eliminar esta Forma de Cobro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Venta") = vbYes Then
                 ' Cheque, card and credit-note lines also remove their detail record before the
                 ' payment line goes.
-                Select Case dtFormaCobro.Rows(lineaCobro)("FormaCobro")
+                Select Case dtFormaCobro.Rows(lineaCobro)("NUMTIPOPAGO")
                     Case "CHE"
                         Call EliminaCheque()
                     Case "TAR"
@@ -360,7 +366,7 @@ Partial Public Class Cobro
 
                 For linea = 0 To dtFormaCobro.Rows.Count - 1
                     cotizacion1.Text = dtFormaCobro.Rows(linea)("Cotizacion1")
-                    importeFormaCobro.Text = dtFormaCobro.Rows(linea)("ImporteFormaCobro")
+                    importeFormaCobro.Text = dtFormaCobro.Rows(linea)("IMPORTE")
 
                     importeIngresado = importeIngresado + Math.Round(((importeFormaCobro.Text * cotizacion1.Text) / TxtMoneda1.Text), canDecimalesRedondeo)
                 Next
