@@ -107,13 +107,13 @@ Partial Public Class CobroClienteAnular
         End If
         If TextBox30.Text.Length = 0 Then
             Mensaje("Ingrese Fecha de Proceso")
-            TextBox9.Focus()
+            TextBox30.Focus()
             Exit Sub
         Else
-            If Not ControlFechaCierre(CType(TextBox9.Text, String)) Then
+            If Not ControlFechaCierre(CType(TextBox30.Text, String)) Then
                 Mensaje("Verifique la Fecha ingresada, debe ser mayor a la Fecha de Cierre actual")
-                TextBox9.Text = ""
-                TextBox9.Focus()
+                TextBox30.Text = ""
+                TextBox30.Focus()
                 Exit Sub
             End If
         End If
