@@ -177,8 +177,8 @@ Partial Public Class CobroClienteAnular
             Me.detFormaCobro.Rows(LineaFP - 1)("NUMEROCAJA") = TextBox32.Text
             Me.detFormaCobro.Rows(LineaFP - 1)("DESCRIPCIONCAJA") = TextBox33.Text
             ' The same text box carries either a deposit number or a cheque number. The column
-            ' that does not apply is blanked. Outside DEP, NumCuenta and CodCredito are left as
-            ' they were.
+            ' that does not apply is blanked. Outside DEP, NumCuenta and CodCredito are emptied as
+            ' on a new line.
             If TextBox51.Text = "DEP" Then
                 Me.detFormaCobro.Rows(LineaFP - 1)("NumeroDeposito") = TextBox11.Text
                 Me.detFormaCobro.Rows(LineaFP - 1)("NumCuenta") = TextBox31.Text
@@ -187,18 +187,20 @@ Partial Public Class CobroClienteAnular
             Else
                 Me.detFormaCobro.Rows(LineaFP - 1)("NumeroCheque") = TextBox11.Text
                 Me.detFormaCobro.Rows(LineaFP - 1)("NumeroDeposito") = ""
+                Me.detFormaCobro.Rows(LineaFP - 1)("NumCuenta") = DBNull.Value
+                Me.detFormaCobro.Rows(LineaFP - 1)("CodCredito") = DBNull.Value
             End If
-            Me.detFormaCobro.Rows(LineaFP - 1)("CodBanco") = TextBox7.Tag
+            Me.detFormaCobro.Rows(LineaFP - 1)("CodBanco") = If(TextBox7.Tag IsNot Nothing, TextBox7.Tag, 0)
             Me.detFormaCobro.Rows(LineaFP - 1)("NumBanco") = TextBox7.Text
             Me.detFormaCobro.Rows(LineaFP - 1)("DesBanco") = TextBox8.Text
             Me.detFormaCobro.Rows(LineaFP - 1)("Vencimiento") = TextBox13.Text
             Me.detFormaCobro.Rows(LineaFP - 1)("Librador") = TextBox14.Text
             Me.detFormaCobro.Rows(LineaFP - 1)("NumTarjeta") = TextBox15.Text
-            Me.detFormaCobro.Rows(LineaFP - 1)("CodTarjeta") = TextBox15.Tag
+            Me.detFormaCobro.Rows(LineaFP - 1)("CodTarjeta") = If(TextBox15.Tag IsNot Nothing, TextBox15.Tag, 0)
             Me.detFormaCobro.Rows(LineaFP - 1)("DesTarjeta") = TextBox22.Text
             Me.detFormaCobro.Rows(LineaFP - 1)("NumeroTarjeta") = TextBox16.Text
             Me.detFormaCobro.Rows(LineaFP - 1)("TipCom") = TextBox26.Text
-            Me.detFormaCobro.Rows(LineaFP - 1)("CodTipCom") = TextBox26.Tag
+            Me.detFormaCobro.Rows(LineaFP - 1)("CodTipCom") = If(TextBox26.Tag IsNot Nothing, TextBox26.Tag, 0)
             Me.detFormaCobro.Rows(LineaFP - 1)("NroCredito") = TextBox28.Text
             Me.detFormaCobro.Rows(LineaFP - 1)("DesDefinido") = TextBox29.Text
             ' LineaCobro holds the 0-based index of the row just written. Resetting LineaFP and
