@@ -13,6 +13,7 @@ Partial Public Class CobroClienteAnular
     Private LineaFP As Integer
     Private EstadoChe As Integer 'para saber si se va a modificar 
     Private EstadoDep As Integer 'para saber si se va a modificar 
+    Private CotizacionFallo As Boolean
 #End Region
 
     Friend WithEvents lblDiferencia As System.Windows.Forms.Label
@@ -103,8 +104,12 @@ Partial Public Class CobroClienteAnular
                 desc = sentFuncion.Descripcion_Tabla("DESMONEDA", "MONEDA", "NUMMONEDA", Me.TextBox50.Text, Principal.EmpCodigo)
                 Me.TextBox25.Text = desc
                 ' The rate is loaded first, then the balance and the decimal places for the new
-                ' currency code.
+                ' currency code, unless the rate lookup failed.
                 MonedaCotizacion()
+                If CotizacionFallo Then
+                    Me.TextBox50.Focus()
+                    Exit Sub
+                End If
                 SaldoRecibo()
                 txtMonedaDecimal(DecimalMoneda(TextBox50.Tag))
 
@@ -113,6 +118,7 @@ Partial Public Class CobroClienteAnular
     End Sub
 
     Private Sub MonedaCotizacion()
+        CotizacionFallo = False
         Try
             Dim existe As New DataSet
             ' The rate is fetched for the currency code in TextBox50.Tag and the date in TextBox9.
@@ -126,12 +132,18 @@ Partial Public Class CobroClienteAnular
             Me.TxtMoneda6.DataBindings.Add(New System.Windows.Forms.Binding("Text", existe, "Table.Cotizacion2Compra"))
             TxtMoneda5.TextoSQL(Me.TxtMoneda5.Text)
             TxtMoneda6.TextoSQL(Me.TxtMoneda6.Text)
-        Catch
+        Catch ex As Exception
+            CotizacionFallo = True
+            Me.TxtMoneda5.DataBindings.Clear()
+            Me.TxtMoneda6.DataBindings.Clear()
+            Me.TxtMoneda5.Text = ""
+            Me.TxtMoneda6.Text = ""
+            Mensaje(ex.Message)
         Finally
-            ' The Catch above swallows any lookup or binding error. This check then reports a
-            ' missing rate for the date, whether a rate is really missing or the lookup failed.
+            ' The Catch above reports any lookup or binding error and clears the rates. This
+            ' check reports a missing rate for the date when the lookup succeeded.
             ' Either empty rate field triggers it.
-            If Me.TxtMoneda5.Text.Length = 0 Or Me.TxtMoneda6.Text.Length = 0 Then Mensaje("No existe una cotización cargada para la fecha " & TextBox9.Text & " , por favor ingrese una")
+            If Not CotizacionFallo AndAlso (Me.TxtMoneda5.Text.Length = 0 Or Me.TxtMoneda6.Text.Length = 0) Then Mensaje("No existe una cotización cargada para la fecha " & TextBox9.Text & " , por favor ingrese una")
         End Try
     End Sub
 
@@ -177,8 +189,6 @@ Partial Public Class CobroClienteAnular
     End Sub
 
     Public Sub AgregarFP()
-        Dim ImporteFP As Decimal = CDec(TxtMoneda4.Text)
-        Dim CotizacionFP As Decimal = CDec(TxtMoneda5.Text)
         If Me.TextBox51.Text.Length = 0 Then
             Mensaje("Ingrese Forma de Cobro")
             Me.TextBox51.Focus()
@@ -194,6 +204,7 @@ Partial Public Class CobroClienteAnular
             Me.TxtMoneda4.Focus()
             Exit Sub
         End If
+        Dim ImporteFP As Decimal = CDec(TxtMoneda4.Text)
         ' Zero and negative amounts are both rejected.
         If ImporteFP <= 0 Then
             Mensaje("Ingrese Importe de Forma de Cobro")
@@ -205,15 +216,16 @@ Partial Public Class CobroClienteAnular
             Me.TxtMoneda5.Focus()
             Exit Sub
         End If
+        Dim CotizacionFP As Decimal = CDec(TxtMoneda5.Text)
 
         'Valida para que no pueda grabar detallada en una forma de cobro los mismos datos que ya existe ingresada.
         If (Me.TextBox51.Text.Trim = "EFE") Then
             Dim c As Integer
             For c = 0 To detFormaCobro.Rows.Count - 1
                 ' This duplicate check runs only for cash ("EFE"). It matches rows on the type
-                ' code and currency code held in the Tags. The match is ignored while the grid's
-                ' current row is selected, so a line can be saved over itself.
-                If (detFormaCobro.Rows(c).Item("CodTipoCobro") = Val(Me.TextBox51.Tag)) And (detFormaCobro.Rows(c).Item("CodMoneda") = Val(Me.TextBox50.Tag)) And (Not dgformas.IsSelected(dgformas.CurrentRowIndex)) Then
+                ' code and currency code held in the Tags. The match is ignored while row c is
+                ' selected in the grid, so a line can be saved over itself.
+                If (detFormaCobro.Rows(c).Item("CodTipoCobro") = Val(Me.TextBox51.Tag)) And (detFormaCobro.Rows(c).Item("CodMoneda") = Val(Me.TextBox50.Tag)) And (Not dgformas.IsSelected(c)) Then
                     'si existe, y el datagrid par ala FP es distinto de la selecionada, entonces no me lo permite grabar, porque ya lo tengo ingresado.
                     Mensaje("La Forma de Cobro ya fue ingresada en el detalle")
                     Me.TextBox51.Focus()
