@@ -451,6 +451,7 @@ Partial Public Class CobroClienteAnular
         If imp <= 0 Then
             Mensaje("Importe no puede ser menor a cero")
             TxtMoneda4.Focus()
+            Exit Sub
         End If
 
         If TextBox51.Text = "DEP" Then
