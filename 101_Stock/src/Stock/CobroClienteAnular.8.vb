@@ -456,6 +456,7 @@ Partial Public Class CobroClienteAnular : Inherits System.Windows.Forms.Form
             If IsDate(TextBox13.Text) = False Then
                 Mensaje("No ha ingresado una fecha correcta")
                 TextBox13.Focus()
+                Exit Sub
             End If
         End If
         ' The duplicate-cheque checks run only while cmdGrabar is enabled and a cheque number is
