@@ -275,9 +275,12 @@ Partial Public Class CobroClienteAnular
         TextBox18.Text = detFactura.Rows(LineaFactu - 1)("Numventa")
         TextBox18.Tag = detFactura.Rows(LineaFactu - 1)("Codventa")
         TextBox19.Text = detFactura.Rows(LineaFactu - 1)("Cuota")
+        TextBox19.Tag = detFactura.Rows(LineaFactu - 1)("CodPagare")
         TxtMoneda9.Text = detFactura.Rows(LineaFactu - 1)("ImpRecibo")
         TextBox20.Text = detFactura.Rows(LineaFactu - 1)("Moneda")
+        TextBox20.Tag = detFactura.Rows(LineaFactu - 1)("CodMoneda")
         TxtMoneda11.Text = detFactura.Rows(LineaFactu - 1)("CotizacionDebito")
+        TxtMoneda25.Text = detFactura.Rows(LineaFactu - 1)("CotizacionDia")
         TxtMoneda14.Text = detFactura.Rows(LineaFactu - 1)("SaldoCuota")
         TextBox21.Text = detFactura.Rows(LineaFactu - 1)("FecVcto")
         TextBox17.Focus()
@@ -366,6 +369,7 @@ Partial Public Class CobroClienteAnular
                 dgFacturas.DataSource = myDataSet2.tables("detFactura")
                 limpiarFactura()
                 EstadoFactura = 0 '''0=nulo  1 = Agregar  2= Editar
+                LineaFactu = 0
                 If detFactura.Rows.Count = 0 Then
                     ' Once no lines remain, the customer can be changed again.
                     TextBox3.Enabled = True
