@@ -23,6 +23,7 @@ Public Class ColorGrilla
 
         ' Only the background brush changes; the text keeps the grid's own foreground brush.
         MyBase.Paint(g, bounds, source, rowNum, pincel, foreBrush, alignToRight)
+        If pincel IsNot backBrush Then pincel.Dispose()
 
     End Sub
 End Class
