@@ -19,7 +19,7 @@ Public Class ColorGrilla2
         Dim sb As SolidBrush
         ' Cambiamos el color del brush para pintar la fila
         If rowView.Item("Exentabruta") <> 0 Then
-            sb = New SolidBrush(Color.Red)
+            sb = CType(Brushes.Red, SolidBrush)
         Else
             ' backBrush must be a SolidBrush, or this cast throws.
             sb = CType(backBrush, SolidBrush)
