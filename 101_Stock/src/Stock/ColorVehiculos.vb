@@ -281,7 +281,7 @@ Partial Public Class ColorVehiculos
         ' Tag is 0 after Limpiar, so delete does nothing until a record has been browsed to or
         ' found.
         If Val(TextBox1.Tag) <> 0 Then
-            Dim frm As New frmMensaje
+            Using frm As New frmMensaje
             frm.lblMensaje.Text = "¿Está seguro de eliminar este registro?"
             frm.ShowDialog()
             If frm.DialogResult = Windows.Forms.DialogResult.Yes Then
@@ -294,6 +294,7 @@ Partial Public Class ColorVehiculos
                     Mensaje("Registro no fue Eliminado")
                 End If
             End If
+            End Using
         End If
         cmdNuevo.Focus()
     End Sub
