@@ -334,9 +334,9 @@ Partial Class ComisionCliente
         Me.dgDetalle.DataMember = ""
         Me.dgDetalle.FlatMode = True
         Me.dgDetalle.HeaderForeColor = System.Drawing.SystemColors.ControlText
-        Me.dgDetalle.Location = New System.Drawing.Point(8, 104)
+        Me.dgDetalle.Location = New System.Drawing.Point(8, 128)
         Me.dgDetalle.Name = "dgDetalle"
-        Me.dgDetalle.Size = New System.Drawing.Size(432, 240)
+        Me.dgDetalle.Size = New System.Drawing.Size(432, 176)
         Me.dgDetalle.TabIndex = 428
         '
         'BottomRightColor
