@@ -289,7 +289,7 @@ Partial Public Class ComisionCliente
     End Sub
 
     Private Sub CargarLinea()
-        CodProducto.Tag = dtListaComision.Rows(Linea - 1).Item(sentFuncion.Descripcion_Tabla("CodProducto", "PRODUCTOS", "CODIGOBARRA", CodCliente.Text, Principal.EmpCodigo))
+        CodProducto.Tag = dtListaComision.Rows(Linea - 1).Item("Codigo")
         CodProducto.Text = CStr(dtListaComision.Rows(Linea - 1).Item("NumCodigo"))
         DesProducto.Text = CStr(dtListaComision.Rows(Linea - 1).Item("Descripcion"))
         Comision.Text = CStr(dtListaComision.Rows(Linea - 1).Item("Comision"))
@@ -585,11 +585,12 @@ Partial Public Class ComisionCliente
         If keyAscii = 42 Then
             CodCliente.Text = ""
             MdBuscador.Buscar_Tabla("CLIENTES", "(RTRIM(APELLIDO)+' '+ RTRIM(NOMBRE))", "CODCLIENTE", "NUMCLIENTE", "Buscar Cliente", "CODEMPRESA = ", "", "", "", "", "", "", "", "", "", "", "")
-        End If
-        If CDbl(MdBuscador.Campo_clave_tablas) <> 0 Then
-            CodCliente.Tag = CStr(MdBuscador.Campo_clave_tablas)
-            CodCliente.Text = MdBuscador.Campo_numero_tablas
-            DesCliente.Text = MdBuscador.Campo_descripcion_tablas
+            If CDbl(MdBuscador.Campo_clave_tablas) <> 0 Then
+                CodCliente.Tag = CStr(MdBuscador.Campo_clave_tablas)
+                CodCliente.Text = MdBuscador.Campo_numero_tablas
+                DesCliente.Text = MdBuscador.Campo_descripcion_tablas
+            End If
+            e.Handled = True
         End If
 
         If keyAscii = 13 Then CodProducto.Focus()
@@ -599,6 +600,7 @@ Partial Public Class ComisionCliente
     Private Sub CodCliente_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles CodCliente.Validated
         Dim CODIGO As Integer
 
+        CodCliente.Tag = sentFuncion.Validar_Tabla("CODCLIENTE", "CLIENTES", "NUMCLIENTE", CodCliente.Text, CStr(Principal.EmpCodigo))
         Dim descValida As String = sentFuncion.Descripcion_Tabla("LTRIM(RTRIM(NOMBRE + APELLIDO))", "CLIENTES", "NUMCLIENTE", CodCliente.Text, Principal.EmpCodigo)
         DesCliente.Text = descValida
 
@@ -696,7 +698,7 @@ Partial Public Class ComisionCliente
     Private Sub Comision_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Comision.Validated
         If IsNothing(Comision.Text.Trim) Or (Comision.Text.Trim) = "0" Then
             Mensaje("El monto de comision no puede ser nulo o cero")
-            CodComision.Focus() : Exit Sub
+            Comision.Focus() : Exit Sub
         End If
     End Sub
 
@@ -725,7 +727,7 @@ Partial Public Class ComisionCliente
         If CodProducto.Text <> "" Then
             txtFocus.Text = "linea"
             txtFocus.Focus()
-            agregarDetalle()
+            If CodProducto.Text <> "" Then agregarDetalle()
         Else
             Mensaje("Ingrese un producto para asignarle la comision")
             CodProducto.Focus()
