@@ -77,10 +77,10 @@ Partial Public Class ComisionPorProducto11
                 End If
 
                 If nodo.Attributes.GetNamedItem("key").Value = Name.ToString & "Color1" Then
-                    TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = Name.ToString & "Color2" Then
-                    BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
@@ -807,6 +807,7 @@ Partial Public Class ComisionPorProducto11
             dtsUnidadCotizacion = funcion.Moneda_Cotizacion(EmpCodigo, textbox19.Tag, Fecha2.FechaCadena).Tables("Table")
             TxtMoneda1.TextoSQL(dtsUnidadCotizacion.Rows(0)("COTIZACION1VENTA"))
         Catch ex As Exception
+            TxtMoneda1.Text = ""
         Finally
             ' OrElse stops before the numeric comparison when the text is empty. Either an empty
             ' box or a 0 rate triggers the warning.
