@@ -88,10 +88,10 @@ Partial Public Class ComisionVendedor
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
                     ' Setting the pickers raises ColorChanged, which is what fills Color1 and
                     ' Color2 for saving on close.
-                    Me.TopLeftColor.Color = Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    Me.BottomRightColor.Color = Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next nodo
@@ -275,7 +275,7 @@ Partial Public Class ComisionVendedor
         Dim CaracterAscii As Short
         CaracterAscii = Asc(e.KeyChar)
         If CaracterAscii = 42 Then
-            Mensaje(Fecha1.Mensaje)
+            Mensaje(Fecha2.Mensaje)
         End If
         If CaracterAscii = 13 Then
             TextBox5.Focus()
@@ -407,8 +407,8 @@ Partial Public Class ComisionVendedor
     Private Sub ArmarCondicion()
         condiciones = ""
         ' Slashes are stripped first, so a date mask holding only separators counts as empty.
-        Dim Fdesde As String = Fecha1.Text.Trim.Replace("/", "")
-        Dim Fhasta As String = Fecha2.Text.Trim.Replace("/", "")
+        Dim Fdesde As String = Fecha1.Text.Replace("/", "").Trim
+        Dim Fhasta As String = Fecha2.Text.Replace("/", "").Trim
         '
         If Fdesde <> "" AndAlso Fhasta <> "" Then
             condiciones &= "AND CV.FECHAVENTA BETWEEN @DESDEFECHA AND @HASTAFECHA "
