@@ -105,6 +105,9 @@ Partial Public Class ComparativoAnualMensual
         TxtMoneda1.TxtMonedaDecimales = Principal.CANDECIMALESCANTIDAD
         TxtMoneda2.TxtMonedaDecimales = Principal.CANDECIMALESCANTIDAD
         TxtMoneda3.TxtMonedaDecimales = Principal.CANDECIMALESCANTIDAD
+        TxtMoneda4.TxtMonedaDecimales = Principal.CANDECIMALESCANTIDAD
+        TxtMoneda5.TxtMonedaDecimales = Principal.CANDECIMALESCANTIDAD
+        TxtMoneda6.TxtMonedaDecimales = Principal.CANDECIMALESCANTIDAD
         TxtMoneda7.TxtMonedaDecimales = Principal.CANDECIMALESCANTIDAD
         TxtMoneda8.TxtMonedaDecimales = Principal.CANDECIMALESCANTIDAD
         TxtMoneda9.TxtMonedaDecimales = Principal.CANDECIMALESCANTIDAD
