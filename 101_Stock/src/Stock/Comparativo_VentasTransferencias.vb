@@ -31,12 +31,13 @@ Partial Public Class Comparativo_VentasTransferencias
     Private Sub MonedaCotizacion()
         Try
             Dim dt As New DataTable
-            ' Only the first row is read; if the date has no rate, Rows(0) throws and the empty
-            ' Catch hides it, leaving the Finally check to report it.
+            ' Only the first row is read; if the date has no rate, Rows(0) throws and the
+            ' Catch clears the box, leaving the Finally check to report it.
             dt = funcion.Moneda_Cotizacion(EmpCodigo, TextBox19.Tag, Fecha2.FechaCadena).Tables("Table")
             TxtMoneda1.TextoSQL(dt.Rows(0).Item("COTIZACION1VENTA")) 'LA OPERACION ES DIRECTA
 
         Catch ex As Exception
+            TxtMoneda1.Text = ""
         Finally
             ' This check runs whether the lookup succeeded or threw, so a missing row and a rate
             ' of zero both end in the same prompt to enter a rate.
@@ -141,8 +142,15 @@ Partial Public Class Comparativo_VentasTransferencias
     End Sub
 
     Private Sub cmdLimpiar1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ComboBox1.SelectedIndex = -1
-        ComboBox1.Focus()
+        If Me.ComboBox2.Text.Trim.Length = 0 Then
+            ComboBox1.SelectedIndex = -1
+            ComboBox1.Focus()
+        Else
+            Mensaje("Debe eliminar primero el Criterio 2")
+            If Me.ComboBox2.Enabled = True Then
+                Me.ComboBox2.Focus()
+            End If
+        End If
     End Sub
 
     Private Sub cmdLimpiar2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -332,7 +340,7 @@ fin = False
         End If
         ' Keys rejected above were already zeroed, so the lookup opens only when StringCadena
         ' accepts the asterisk; the key is then swallowed so it is not typed.
-        If SHKey = 42 And TextBox21.ReadOnly = False Then
+        If SHKey = 42 And TextBox1.ReadOnly = False Then
             Call Buscar_Tabla("SUCURSAL", "RTRIM(DESSUCURSAL)", "CODSUCURSAL", "NUMSUCURSAL", "Buscar Sucursal", "", "", "", "", "", "", "", "", "", "", "", "")
             ' A nonzero key means a branch was picked: the key goes to Tag, the branch number to
             ' Text, and the description to Label23.
