@@ -389,12 +389,12 @@ Partial Public Class CompraCOPIA
                         nomImpresora = dr("impresora")
                     Loop
                 Catch ex As Exception
-
+                    Mensajes(ex.Message)
                 Finally
                     dr.Close()
                 End Try
             Catch ex As Exception
-
+                Mensajes(ex.Message)
             End Try
 
             TextBox4.Focus()
