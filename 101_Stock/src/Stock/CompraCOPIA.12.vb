@@ -38,7 +38,6 @@ Partial Public Class CompraCOPIA
                             'VALIDACION DE TIMBRADO NUMEROS
                             Me.TextBox4.SelectionStart = 0
                             Me.TextBox4.SelectionLength = 6
-                            Clipboard.SetDataObject(TextBox4.SelectedText)
                             Dim cadena As String
                             Dim ubicacion, largo As Integer
                             Dim inicio As Int32
@@ -265,11 +264,11 @@ Partial Public Class CompraCOPIA
                     Dim Cantidad_producto As Decimal = CDec(TxtMoneda3.Text)
                     Dim Precio_producto As Decimal = CDec(TxtMoneda4.Text)
                     If CDbl(TxtMoneda17.Text) = 0 Then
-                        TxtMoneda5.TextoSQL(CStr(Math.Round(Cantidad_producto * Precio_producto)))
+                        TxtMoneda5.TextoSQL(CStr(Math.Round(Cantidad_producto * Precio_producto, candecimales)))
                         TxtMoneda6.Text = CStr(0)
                     Else
                         TxtMoneda5.Text = CStr(0)
-                        TxtMoneda6.TextoSQL(CStr(Math.Round(Cantidad_producto * Precio_producto)))
+                        TxtMoneda6.TextoSQL(CStr(Math.Round(Cantidad_producto * Precio_producto, candecimales)))
                     End If
                 End If
                 If TextBox35.Text = "" Then
