@@ -6,13 +6,13 @@ Partial Public Class CompraCOPIA
     Inherits System.Windows.Forms.Form
 
     Private Sub TxtMoneda11_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMoneda11.Validated
-        Dim Dec As Decimal = TxtMoneda10.Text
-        Dim INV As Decimal = TxtMoneda7.Text
-        Dim EXE As Decimal = TxtMoneda8.Text
-        Dim GRA As Decimal = TxtMoneda11.Text
+        Dim Dec As Decimal = If(TxtMoneda10.Text = "", 0D, CDec(TxtMoneda10.Text))
+        Dim INV As Decimal = If(TxtMoneda7.Text = "", 0D, CDec(TxtMoneda7.Text))
+        Dim EXE As Decimal = If(TxtMoneda8.Text = "", 0D, CDec(TxtMoneda8.Text))
+        Dim GRA As Decimal = If(TxtMoneda11.Text = "", 0D, CDec(TxtMoneda11.Text))
 
         ' The total is TxtMoneda7 + TxtMoneda8 + TxtMoneda11 - TxtMoneda10, for example 1000 + 500
-        ' + 150 - 50 = 1600. Each Text is converted to Decimal implicitly, so an empty box throws.
+        ' + 150 - 50 = 1600. Each Text is converted to Decimal, and an empty box counts as 0.
         ' btAceptar later compares TxtMoneda12 with the instalment sum in TxtMoneda14.
         Dim Suma As String = CStr(INV + EXE + GRA - Dec)
 
@@ -27,6 +27,7 @@ Partial Public Class CompraCOPIA
         If Not (IsDate(Fecha1.FechaCadena)) Then
             Mensaje("Ingrese la fecha", WinPopup1)
             Fecha1.Focus()
+            Exit Sub
         Else
             If TextBox3.Text = "AUC" Then
                 validez = funcion.Descripcion_Tabla("FECHAVALIDEZ", "RANGOSACTIVOS", " CODCOMPROBANTE = " & Val(TextBox3.Tag) & " AND " & Val(TextBox4.Text) & " BETWEEN RANGO1 AND RANGO2 AND ACTIVO ", 1, EmpCodigo)
