@@ -50,6 +50,8 @@ Partial Public Class CompraCOPIA
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
 
         Catch
+            TxtMoneda1.Text = ""
+            TxtMoneda2.Text = ""
         Finally
             ' Finally also runs after a caught error, so a failed or empty lookup still ends in
             ' this warning.
@@ -171,6 +173,8 @@ Partial Public Class CompraCOPIA
         TextBox25.Text = "" 'Vencimientos
 
         detPaganza.Rows.Clear()
+        Linea_2 = 0
+        EstadoDetalle2 = 0
         DgCuotas.TableStyles.Clear()
         DgCuotas.DataSource = Nothing
     End Sub
@@ -182,9 +186,10 @@ Partial Public Class CompraCOPIA
     ''' </summary>
     Private Sub textfocus2_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles textfocus2.GotFocus
         If textfocus2.Text = "linea" Then
-            agregarNuevaCuota()
-            textfocus2.Text = "agregarcuotas()"
-            textfocus2.Focus()
+            If agregarNuevaCuota() Then
+                textfocus2.Text = "agregarcuotas()"
+                textfocus2.Focus()
+            End If
         End If
         If textfocus2.Text = "agregarcuotas()" Then
             agregarcuotas()
@@ -323,6 +328,7 @@ Partial Public Class CompraCOPIA
         MakeDataStylePaganza()
         DgCuotas.DataSource = myDataSet2.Tables("detPaganza")
         MakeTotalesPaganzas()
+        agregarNuevaCuota = True
     End Function
 
 
@@ -597,6 +603,8 @@ Partial Public Class CompraCOPIA
         reporte.PrintOptions.PrinterName = printerName
         ' Prints one copy, not collated. Start and end page 0 print all pages.
         reporte.PrintToPrinter(1, False, 0, 0)
+        reporte.Close()
+        reporte.Dispose()
     End Sub
 
 #End Region
