@@ -428,7 +428,7 @@ Partial Public Class CompraCOPIA
                 End If
                 CodTpy = CodTpy.Trim & CStr(DesdeAuxiliar).Trim
 
-                detTarjeta.Rows(Linea_8 - 1).Item("CodProducto") = TextBox5.Tag
+                detTarjeta.Rows(Linea_8 - 1).Item("CodProducto") = TextBox9.Tag
                 detTarjeta.Rows(Linea_8 - 1).Item("NumTpy") = TextBox5.Text
                 detTarjeta.Rows(Linea_8 - 1).Item("Cantidad") = Val(TextBox20.Text.Trim) - Val(TextBox5.Text.Trim) + 1
                 detTarjeta.Rows(Linea_8 - 1).Item("CantidadTotal") = CantidadAux
