@@ -529,7 +529,7 @@ Partial Public Class CompraCOPIA
             Else
                 CargarDsn()
             End If
-        Else
+        ElseIf TextBox21.Text.Trim.Length > 0 Then
             Principal.Mensaje("La serie debe tener más de 15 digitos", Nothing)
             TextBox21.Focus()
         End If
