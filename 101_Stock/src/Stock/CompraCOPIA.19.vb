@@ -153,6 +153,8 @@ Partial Public Class CompraCOPIA
 
             crReporte.PrintToPrinter(1, False, 0, 0)
         End If
+        crReporte.Close()
+        crReporte.Dispose()
 
     End Sub
 
@@ -328,7 +330,7 @@ Partial Public Class CompraCOPIA
             Me.TxtMoneda34.Focus()
         End If
         If Key = 42 And TextBox35.ReadOnly = False Then
-            MdBuscador.Buscar_Tabla("SUCURSAL", "DESSUCURSAL", "CODSUCURSAL", "NUMSUCURSAL", "Buscar Sucursal", " (CODSUCURSALPERTENECE =  " & TextBox8.Tag & " or CODSUCURSALPERTENECE IS NOT NULL) AND CODEMPRESA = ", "", "", "", "", "", "", "", "", "", "", "")
+            MdBuscador.Buscar_Tabla("SUCURSAL", "DESSUCURSAL", "CODSUCURSAL", "NUMSUCURSAL", "Buscar Sucursal", " (CODSUCURSALPERTENECE =  " & TextBox8.Tag & " or CODSUCURSALPERTENECE IS NULL) AND CODEMPRESA = ", "", "", "", "", "", "", "", "", "", "", "")
             If MdBuscador.Campo_clave_tablas <> "0" Then
                 TextBox35.Tag = Val(MdBuscador.Campo_clave_tablas)
                 TextBox35.Text = MdBuscador.Campo_numero_tablas
@@ -392,6 +394,7 @@ Partial Public Class CompraCOPIA
     Private Sub compraverificacion()
         Dim textocod As String
         textocod = TextBox1.Text.Trim
+        If textocod = "" Then Exit Sub
         Ver = New VerInformes
         reporte = New Reportes.infControlCompraVerificacion
         reporte.SetDataSource(informe.infControlCargaComprasVerificacion(CInt(textocod), candecimales, TextBox6.Tag, TxtMoneda1.Text.Trim, TxtMoneda2.Text.Trim, 0))
