@@ -250,7 +250,7 @@ Partial Public Class CompraCOPIA
             detCompra.Rows(Me.Linea - 1).Item("UltimoCosto") = CostoDescontado
             detCompra.Rows(Me.Linea - 1).Item("Exenta") = TxtMoneda5.Text
             detCompra.Rows(Me.Linea - 1).Item("Gravada") = TxtMoneda6.Text
-            detCompra.Rows(Me.Linea - 1).Item("ImporteConDescuento") = Gravada - ImporteConDescuento
+            detCompra.Rows(Me.Linea - 1).Item("ImporteConDescuento") = (Exenta + Gravada) - ImporteConDescuento
             detCompra.Rows(Me.Linea - 1).Item("Iva") = ImporteIvaN
             detCompra.Rows(Me.Linea - 1).Item("Eliminado") = 0
             detCompra.Rows(Me.Linea - 1).Item("PorIva") = TxtMoneda17.Text
@@ -284,7 +284,7 @@ Partial Public Class CompraCOPIA
             detCompra.Rows(numRow - 1).Item("UltimoCosto") = CostoDescontado
             detCompra.Rows(numRow - 1).Item("Exenta") = TxtMoneda5.Text
             detCompra.Rows(numRow - 1).Item("Gravada") = TxtMoneda6.Text
-            detCompra.Rows(numRow - 1).Item("ImporteConDescuento") = Gravada - ImporteConDescuento
+            detCompra.Rows(numRow - 1).Item("ImporteConDescuento") = (Exenta + Gravada) - ImporteConDescuento
             detCompra.Rows(numRow - 1).Item("Iva") = ImporteIvaN
             detCompra.Rows(numRow - 1).Item("Eliminado") = 0
             detCompra.Rows(numRow - 1).Item("PorIva") = TxtMoneda17.Text
@@ -317,6 +317,8 @@ Partial Public Class CompraCOPIA
         Dim precioMayorista As Decimal
         Dim precioDetalle As Decimal
         For l = 0 To detCompra.Rows.Count - 1
+            costoSugeridoMayorista = 0
+            costoSugeridoDetalle = 0
             costoMayorista = Principal.funcion.Descripcion_Tabla("1), (PRECIOVENTA", "PRECIO WHERE CODTIPOCLIENTE = 1 AND CODSUCURSAL = " & Principal.SucCodigo & " AND CODPRODUCTO = " & detCompra.Rows(l).Item("CODPRODUCTO") & " " _
                                         & "AND CODMONEDA = " & TextBox10.Tag & " AND CODEMPRESA = " & Principal.EmpCodigo & " " _
                                         & "--", "", "", CStr(Principal.EmpCodigo))
@@ -333,6 +335,7 @@ Partial Public Class CompraCOPIA
             For c = 0 To detPorcentajePrecio.Rows.Count - 1
                 costo = detCompra.Rows(l).Item("COSTO")
                 porcentaje = detPorcentajePrecio.Rows(c).Item("PORCENTAJE")
+                costototal = 0
                 If porcentaje > 0 Then
                     costototal = costo + System.Math.Round(((costo * porcentaje) / 100), 5)
                 End If
