@@ -7,6 +7,11 @@ Partial Public Class CompraCOPIA
     Private Sub Grabar()
         Dim sender As Object = Nothing
         Dim e As EventArgs = Nothing
+        If Not IsDate(Fecha1.Text) Then
+            Mensaje("Ingrese una fecha", WinPopup1)
+            Fecha1.Focus()
+            Exit Sub
+        End If
         If TextBox3.Text = "AUC" Then
             validez = funcion.Descripcion_Tabla("FECHAVALIDEZ", "RANGOSACTIVOS", " CODCOMPROBANTE = " & Val(TextBox3.Tag) & " AND " & Val(TextBox4.Text) & " BETWEEN RANGO1 AND RANGO2 AND ACTIVO ", 1, EmpCodigo)
             If Not validez = "0" Then
