@@ -331,9 +331,7 @@ Partial Public Class CompraCOPIAFennobex
 
     Private Sub dgDetalle_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgDetalle.KeyDown
         If e.KeyCode = Keys.Delete Then
-            If MsgBox("Desea eliminar la linea del Detalle?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                Principal.Mensaje("Borrando", WinPopup1)
-            End If
+            EliminarDetalle()
         End If
     End Sub
 
