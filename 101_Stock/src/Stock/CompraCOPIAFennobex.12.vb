@@ -46,7 +46,6 @@ Partial Public Class CompraCOPIAFennobex
                             End If
                             TextBox4.SelectionStart = 0
                             TextBox4.SelectionLength = 6
-                            System.Windows.Forms.Clipboard.SetDataObject(TextBox4.SelectedText)
                             Dim indice As Integer
                             Dim puntoexp As String = TextBox4.SelectedText
 
@@ -273,11 +272,11 @@ Partial Public Class CompraCOPIAFennobex
                     costopvigente = CDec(TxtMoneda4.Text)
 
                     If CDbl(TxtMoneda17.Text) = 0 Then
-                        TxtMoneda5.TextoSQL(Math.Round(cantiadad * costopvigente))
+                        TxtMoneda5.TextoSQL(Math.Round(cantiadad * costopvigente, candecimales))
                         TxtMoneda6.Text = 0
                     Else
                         TxtMoneda5.Text = 0
-                        TxtMoneda6.TextoSQL(Math.Round(cantiadad * costopvigente))
+                        TxtMoneda6.TextoSQL(Math.Round(cantiadad * costopvigente, candecimales))
                     End If
                 End If
 
