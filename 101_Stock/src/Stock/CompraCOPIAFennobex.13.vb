@@ -19,6 +19,7 @@ Partial Public Class CompraCOPIAFennobex
         If Not (IsDate(Fecha1.FechaCadena)) Then
             Mensaje("Ingrese la fecha", WinPopup1)
             Fecha1.Focus()
+            Exit Sub
         Else
             ''Valida el fecha de validez del comprobante
             If TextBox3.Text = "AUC" Then
