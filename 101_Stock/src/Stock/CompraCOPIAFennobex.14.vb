@@ -9,6 +9,7 @@ Namespace Stock
 #Region "Funciones de la clase Compra"
 
         Private Sub MonedaCotizacion()
+            Dim huboError As Boolean = False
 
             Try
                 Dim DatasetCotizacion As New DataSet
@@ -32,11 +33,15 @@ Namespace Stock
                 rbCotizacion2Venta.Checked = True
                 TxtMoneda2.Text = rbCotizacion2Venta.Tag
                 TxtMoneda2.TextoSQL(TxtMoneda2.Text)
-            Catch
+            Catch ex As Exception
+                huboError = True
+                TxtMoneda1.Text = ""
+                TxtMoneda2.Text = ""
+                Mensaje("Error al obtener la cotización: " & ex.Message, WinPopup1)
             Finally
-                ' This runs even when the lookup above threw, because the Catch is empty. An empty
-                ' rate from any cause shows this message.
-                If TxtMoneda1.Text.Length = 0 Or TxtMoneda2.Text.Length = 0 Then
+                ' When the lookup above threw, the Catch has already shown the error. Otherwise an
+                ' empty rate shows this message.
+                If Not huboError And (TxtMoneda1.Text.Length = 0 Or TxtMoneda2.Text.Length = 0) Then
                     Mensaje(("No existe una cotización cargada para la fecha " & Fecha1.FechaCadena & " , por favor ingrese una"), WinPopup1)
                 End If
             End Try
@@ -202,7 +207,7 @@ Namespace Stock
             If EstadoDetalle2 = 2 Then
                 Dim x As Integer
                 x = Linea_2
-                detPaganza.Rows(x - 1)("Cuota") = TxtMoneda16.Text
+                detPaganza.Rows(x - 1)("Cuota") = IIf(TxtMoneda16.Text = "", x, TxtMoneda16.Text)
                 detPaganza.Rows(x - 1)("Importe") = TxtMoneda13.Text
                 detPaganza.Rows(x - 1)("Vencimiento") = TextBox25.Text
                 Linea_2 = 0
@@ -587,6 +592,8 @@ Namespace Stock
             reporte.PrintOptions.PrinterName = printerName
             ' One copy, not collated. Start and end page 0 print every page.
             reporte.PrintToPrinter(1, False, 0, 0)
+            reporte.Close()
+            reporte.Dispose()
         End Sub
 
         Public Function Impfactura() As DataSet
