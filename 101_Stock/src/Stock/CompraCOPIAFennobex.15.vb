@@ -635,9 +635,11 @@ Partial Public Class CompraCOPIAFennobex
             Exit Sub
         End If
 
-        ' Val stops at the first character it cannot read as part of a number, so for example
-        ' "0,75" gives 0 and is rejected here.
-        If Val(TxtMoneda18.Text) = 0 Then
+        ' The rate is read with the current culture, so for example "0,75" is taken as a
+        ' valid rate; text that cannot be read gives 0 and is rejected here.
+        Dim decCotizacion As Decimal
+        Decimal.TryParse(TxtMoneda18.Text, decCotizacion)
+        If decCotizacion = 0 Then
             Mensaje("La cotizacion no puede ser 0", WinPopup1)
             TxtMoneda18.Focus()
             Exit Sub
@@ -649,7 +651,8 @@ Partial Public Class CompraCOPIAFennobex
             Exit Sub
         End If
 
-        If Val(TxtMoneda19.Text) = 0 Then
+        Decimal.TryParse(TxtMoneda19.Text, decCotizacion)
+        If decCotizacion = 0 Then
             Mensaje("La cotizacion no puede ser 0", WinPopup1)
             TxtMoneda19.Focus()
             Exit Sub
