@@ -521,7 +521,7 @@ Partial Public Class CompraCOPIAFennobex
                 CargarDsn()
             End If
 
-        Else
+        ElseIf TextBox21.Text.Trim.Length > 0 Then
 
             Mensaje("La serie debe tener más de 15 digitos")
             TextBox21.Focus()
