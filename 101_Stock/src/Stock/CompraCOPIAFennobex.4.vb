@@ -219,7 +219,7 @@ Partial Public Class CompraCOPIAFennobex
             Me.detCompra.Rows(Linea - 1)("UltimoCosto") = ultimoCostoMoneda
             Me.detCompra.Rows(Linea - 1)("Exenta") = TxtMoneda5.Text
             Me.detCompra.Rows(Linea - 1)("Gravada") = TxtMoneda6.Text
-            Me.detCompra.Rows(Linea - 1)("ImporteConDescuento") = Decimal.Subtract(cos, totalCostoGrava)
+            Me.detCompra.Rows(Linea - 1)("ImporteConDescuento") = Decimal.Subtract(Decimal.Add(costo, cos), totalCostoGrava)
             Me.detCompra.Rows(Linea - 1)("Iva") = IvaGrava
             Me.detCompra.Rows(Linea - 1)("Eliminado") = 0
             Me.detCompra.Rows(Linea - 1)("PorIva") = TxtMoneda17.Text
@@ -252,7 +252,7 @@ Partial Public Class CompraCOPIAFennobex
             Me.detCompra.Rows(c - 1)("UltimoCosto") = ultimoCostoMoneda
             Me.detCompra.Rows(c - 1)("Exenta") = TxtMoneda5.Text
             Me.detCompra.Rows(c - 1)("Gravada") = TxtMoneda6.Text
-            Me.detCompra.Rows(c - 1)("ImporteConDescuento") = Decimal.Subtract(cos, totalCostoGrava)
+            Me.detCompra.Rows(c - 1)("ImporteConDescuento") = Decimal.Subtract(Decimal.Add(costo, cos), totalCostoGrava)
             Me.detCompra.Rows(c - 1)("Iva") = IvaGrava
             Me.detCompra.Rows(c - 1)("Eliminado") = 0
             Me.detCompra.Rows(c - 1)("PorIva") = TxtMoneda17.Text
@@ -312,6 +312,7 @@ Partial Public Class CompraCOPIAFennobex
 
             For a = 0 To detPorcentajePrecio.Rows.Count - 1
                 costo = CDec(detCompra.Rows(i).Item("COSTO"))
+                precio = 0
                 porcentaje = CDec(detPorcentajePrecio.Rows(a).Item("PORCENTAJE"))
                 If porcentaje > 0 Then
                     precio = costo + System.Math.Round(costo * porcentaje / 100, 5)
