@@ -240,11 +240,11 @@ Partial Public Class CompraCOPIAVerificacion
                     Dim cant As Decimal = TxtMoneda3.Text
                     Dim precioPorCantidad As Decimal = TxtMoneda4.Text
                     If CDbl(TxtMoneda17.Text) = 0 Then
-                        TxtMoneda5.TextoSQL(Decimal.Round(cant * precioPorCantidad))
+                        TxtMoneda5.TextoSQL(Decimal.Round(cant * precioPorCantidad, candecimales))
                         TxtMoneda6.Text = 0
                     Else
                         TxtMoneda5.Text = 0
-                        TxtMoneda6.TextoSQL(Decimal.Round(cant * precioPorCantidad))
+                        TxtMoneda6.TextoSQL(Decimal.Round(cant * precioPorCantidad, candecimales))
                     End If
                 End If
                 If TextBox35.Text = "" Then
@@ -321,11 +321,11 @@ Partial Public Class CompraCOPIAVerificacion
         Dim cantidad As Decimal = TxtMoneda3.Text
         Dim precio As Decimal = TxtMoneda4.Text
         If CDbl(TxtMoneda17.Text) = 0 Then
-            TxtMoneda5.TextoSQL(Decimal.Round(cantidad * precio))
+            TxtMoneda5.TextoSQL(Decimal.Round(cantidad * precio, candecimales))
             TxtMoneda6.Text = 0
         Else
             TxtMoneda5.Text = 0
-            TxtMoneda6.TextoSQL(Decimal.Round(cantidad * precio))
+            TxtMoneda6.TextoSQL(Decimal.Round(cantidad * precio, candecimales))
         End If
     End Sub
 
