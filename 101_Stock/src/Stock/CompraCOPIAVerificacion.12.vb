@@ -15,6 +15,7 @@ Partial Public Class CompraCOPIAVerificacion
         If Not IsDate(Fecha1.FechaCadena) Then
             Mensaje("Ingrese la fecha", WinPopup1)
             Fecha1.Focus()
+            Exit Sub
         Else
 
             If TextBox3.Text = "AUC" Then
