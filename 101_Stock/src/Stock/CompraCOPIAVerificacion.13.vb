@@ -126,9 +126,10 @@ Partial Public Class CompraCOPIAVerificacion
     Private Sub textfocus2_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles textfocus2.GotFocus
         If textfocus2.Text = "linea" Then
 
-            agregarNuevaCuota()
-            textfocus2.Text = "agregarcuotas()"
-            textfocus2.Focus()
+            If agregarNuevaCuota() Then
+                textfocus2.Text = "agregarcuotas()"
+                textfocus2.Focus()
+            End If
         End If
 
         ' Runs in the same call as the block above, because that block has just set the text this
@@ -183,7 +184,7 @@ Partial Public Class CompraCOPIAVerificacion
         ' State 2 means Linea_2 (1-based) holds the row being edited. The row is overwritten in
         ' place and the edit state is reset, so the next call appends a new row.
         If EstadoDetalle2 = 2 Then
-            detPaganza.Rows(Linea_2 - 1).Item("Cuota") = TxtMoneda16.Text
+            detPaganza.Rows(Linea_2 - 1).Item("Cuota") = IIf(TxtMoneda16.Text = "", Linea_2, TxtMoneda16.Text)
             detPaganza.Rows(Linea_2 - 1).Item("Importe") = TxtMoneda13.Text
             detPaganza.Rows(Linea_2 - 1).Item("Vencimiento") = TextBox25.Text
             Linea_2 = 0
@@ -280,13 +281,13 @@ Partial Public Class CompraCOPIAVerificacion
         If TxtMoneda13.Text.Length = 0 Then
             Mensaje("Debe cargar importe de Cuota", WinPopup1)
             TxtMoneda16.Focus()
-            Exit Function
+            Return False
         End If
 
         If TextBox25.Text.Length = 0 Then
             Mensaje("Ingrese Fecha de Vencimiento", WinPopup1)
             TextBox25.Focus()
-            Exit Function
+            Return False
         End If
 
         MakeDataSetPaganza()
@@ -297,6 +298,7 @@ Partial Public Class CompraCOPIAVerificacion
         ' A mismatch with the invoice total only raises a warning, and the new row stays in the
         ' table.
         MakeTotalesPaganzas()
+        Return True
 
     End Function
 
