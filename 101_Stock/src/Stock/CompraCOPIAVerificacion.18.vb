@@ -64,6 +64,8 @@ Partial Public Class CompraCOPIAVerificacion
         Dim strPath As String
         Dim imprime As New SentInformes.Informes
         Dim infRetCompraNF As New Reportes.impRetencionCompraNF
+        Dim nomImpresora As String
+        Try
         Dim codCompro = funcion.Maximo("CODCOMPROBANTE", "PAGORETENCION PR WHERE PR.ESTADO = 0 AND PR.CODRETEN = " & codReten & "  ")
         nomImpresora = funcion.Descripcion_Tabla("IMPRESORA", "DETPC", "CODSUCURSAL = " & TextBox8.Tag & " AND CODCOMPROBANTE = " & codCompro & " AND IP", IpMaquina, EmpCodigo)
         If nomImpresora = "" Then
@@ -106,6 +108,10 @@ Partial Public Class CompraCOPIAVerificacion
             Mensaje("Imprimiendo...", WinPopup1)
             infRetCompraNF.PrintToPrinter(1, 0, 0, 0)
         End If
+        Finally
+            infRetCompraNF.Close()
+            infRetCompraNF.Dispose()
+        End Try
     End Sub
     Private Sub TextBox26_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox26.Validated
         If cmdGrabar.Enabled = True Then
@@ -398,6 +404,9 @@ Partial Public Class CompraCOPIAVerificacion
         Ver.MyCrystalReportViewer1.ReportSource = reporte
         Ver.WindowState = FormWindowState.Maximized
         Ver.ShowDialog()
+        reporte.Close()
+        reporte.Dispose()
+        Ver.Dispose()
     End Sub
 
     Private Sub TextBox8_TextChanged(sender As System.Object, e As System.EventArgs) Handles TextBox8.TextChanged
