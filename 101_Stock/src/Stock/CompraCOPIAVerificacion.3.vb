@@ -298,8 +298,8 @@ Partial Public Class CompraCOPIAVerificacion
         mayorista = 0
         Costosinpor = 0
         Dim mayoristavigente, detallevigente As Decimal
-        ' fincalculo, preciocalc1 and preciocalc2 are declared outside this loop, so they keep
-        ' values from the previous detail row.
+        ' fincalculo, preciocalc1 and preciocalc2 are declared outside this loop; fincalculo is
+        ' reset for each percentage row, so no value is kept from the previous detail row.
         For i = 0 To detCompra.Rows.Count - 1
             mayorista = funcion.Descripcion_Tabla("1), (PRECIOVENTA", "PRECIO WHERE CODTIPOCLIENTE = 1 AND CODSUCURSAL = " + CodigoSQL(SucCodigo) + " AND CODPRODUCTO = " & CodigoSQL(detCompra.Rows(i)("CODPRODUCTO")) & " " & "AND CODMONEDA = " & CodigoSQL(TextBox10.Tag) & " AND CODEMPRESA = " & CodigoSQL(EmpCodigo) & " " & "--", "", "", EmpCodigo)
             mayoristavigente = mayorista
@@ -311,9 +311,10 @@ Partial Public Class CompraCOPIAVerificacion
 
 
             ' Each percentage row marks the cost up by its PORCENTAJE, rounded to 5 decimals, e.g.
-            ' cost 200 at 25% gives 250. A non-positive percentage leaves fincalculo unchanged.
+            ' cost 200 at 25% gives 250. A non-positive percentage gives 0, so the current price is kept.
             ' For each client type the last matching row wins.
             For j = 0 To detPorcentajePrecio.Rows.Count - 1
+                fincalculo = 0
                 Costosinpor = CType(detCompra.Rows(i)("COSTO"), Decimal)
                 Porcentaje = CType(detPorcentajePrecio.Rows(j)("PORCENTAJE"), Decimal)
                 If Porcentaje > 0 Then fincalculo = Costosinpor + Math.Round(Costosinpor * Porcentaje / 100, 5)
