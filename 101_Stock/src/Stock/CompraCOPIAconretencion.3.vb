@@ -64,6 +64,7 @@ Partial Public Class CompraCOPIAconretencion
             For j = 0 To detPorcentajePrecio.Rows.Count - 1
                 CostoBruto = detCompra.Rows(i)("COSTOBRUTO")
                 porcentaje = detPorcentajePrecio.Rows(j)("PORCENTAJE")
+                costobruto2 = 0
                 If porcentaje > 0 Then
                     ' Only positive percentages produce a markup price. Example: COSTOBRUTO 200
                     ' with PORCENTAJE 30 gives 200 + 60 = 260, rounded to 5 decimals. PORCENTAJE
@@ -351,7 +352,7 @@ Partial Public Class CompraCOPIAconretencion
             Call CargarLineaOrdenCompra()
 
         Catch ex As Exception
-            MsgBox(e.ToString())
+            MsgBox(ex.Message)
         Finally
 
         End Try
@@ -391,8 +392,8 @@ Partial Public Class CompraCOPIAconretencion
     End Sub
     ''' <summary>
     ''' tipo selects the grid to refresh: 0 instalments, 1 purchase orders, 2 expenses, 3 price
-    ''' percentages, 4 payment forms. Any exception is swallowed, so a failure stops the refresh
-    ''' silently.
+    ''' percentages, 4 payment forms. Any exception stops the refresh and its message is shown
+    ''' to the user.
     ''' </summary>
     Private Sub MostrarDataGrid(Optional ByVal tipo As Integer = 0)
         Try
@@ -507,6 +508,7 @@ Partial Public Class CompraCOPIAconretencion
 
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
         End Try
 
