@@ -45,6 +45,8 @@ Partial Public Class CompraCOPIAconretencion
                 reporte.PrintOptions.PrinterName = nomImpresora
                 ' This prints one uncollated copy; a start and end page of 0 prints every page.
                 reporte.PrintToPrinter(1, False, 0, 0)
+                reporte.Close()
+                reporte.Dispose()
             End If
         End If
         QuieroImprimir = MsgBox("¿Desea imprimir este comprobante?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Compra")
@@ -79,6 +81,8 @@ Partial Public Class CompraCOPIAconretencion
                 reporte.SetDataSource(informe.ImpCompra(CLng(TextBox1.Text), candecimales))
                 reporte.PrintOptions.PrinterName = nomImpresora
                 reporte.PrintToPrinter(1, False, 0, 0)
+                reporte.Close()
+                reporte.Dispose()
             End If
         End If
 
@@ -139,7 +143,7 @@ Partial Public Class CompraCOPIAconretencion
             Exit Sub
         End If
         ' When a line is being edited, lineaPago keeps the index of the line being edited.
-        If modificarFormaPago = False Then lineaPago = detFormaPago.Rows.Count + 1
+        If modificarFormaPago = False Then lineaPago = Val(detFormaPago.Compute("MAX(LIN)", "").ToString) + 1
         cotizacion1.TextoSQL(CDec(TxtMoneda36.Text))
         cotizacion2.TextoSQL(CDec(TxtMoneda34.Text))
         importeFormaPago.TextoSQL(CDec(TxtMoneda32.Text))
@@ -339,11 +343,12 @@ Partial Public Class CompraCOPIAconretencion
             modificarTarjeta = False
             modificarNotaCredito = False
         Else
-            ' The new LIN is one past the current row count, and the new row is the last one, at
+            ' The new LIN is one past the highest LIN in use, and the new row is the last one, at
             ' index Lin - 1.
             Dim Lin As Integer = detFormaPago.Rows.Count + 1
             Dim Row As DataRow = detFormaPago.NewRow()
-            Row("Lin") = Lin
+            Dim MaxLin As Object = detFormaPago.Compute("MAX(LIN)", "")
+            Row("Lin") = If(IsDBNull(MaxLin), 0, CLng(MaxLin)) + 1
             detFormaPago.Rows.Add(Row)
             detFormaPago.Rows(Lin - 1).Item("CODTIPOPAGO") = CodTipoPago
             detFormaPago.Rows(Lin - 1).Item("NUMTIPOPAGO") = TipoPago
@@ -368,8 +373,8 @@ Partial Public Class CompraCOPIAconretencion
         Label60.Text = detFormaPago.Rows((Linea_6 - 1)).Item("DESTIPOPAGO")
         TxtMoneda32.Text = detFormaPago.Rows((Linea_6 - 1)).Item("IMPORTE")
 
-        TextBox1.Tag = detFormaPago.Rows((Linea_6 - 1)).Item("NUMCAJA")
-        TextBox1.Text = detFormaPago.Rows((Linea_6 - 1)).Item("NUMEROCAJA")
+        NumCaja = detFormaPago.Rows((Linea_6 - 1)).Item("NUMCAJA")
+        NumeroCaja = detFormaPago.Rows((Linea_6 - 1)).Item("NUMEROCAJA")
         TextBox2.Tag = detFormaPago.Rows((Linea_6 - 1)).Item("CODCONCEPTO")
         TextBox2.Text = detFormaPago.Rows((Linea_6 - 1)).Item("NUMCONCEPTO")
         Label2.Text = detFormaPago.Rows((Linea_6 - 1)).Item("DESCONCEPTO")
