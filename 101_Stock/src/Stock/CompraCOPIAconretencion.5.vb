@@ -365,9 +365,9 @@ Partial Public Class CompraCOPIAconretencion
     Private Sub TextBox5_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox32.Focus()
+                TxtMoneda32.Focus()
             Case Keys.Down
-                TxtMoneda24.Focus()
+                TextBox24.Focus()
         End Select
     End Sub
 
