@@ -320,12 +320,13 @@ Partial Public Class CompraCOPIAconretencion
         End If
 
         TxtMoneda37.TextoSQL(vuelto)
-        If vuelto >= 0 Then
+        If importeIngresado >= importeTotal Then
             diferencia = 0
         End If
     End Sub
     Private Sub dgFormaPago_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Dim linAnterior As Integer
+        Dim importeAnterior As Decimal
         Try
             ' While a line is being edited, a click reselects that line instead of picking
             ' another, so only one line is edited at a time. Hiding Panel6 clears the flag.
@@ -339,6 +340,7 @@ Partial Public Class CompraCOPIAconretencion
             Dim myHitTest As DataGrid.HitTestInfo
             myHitTest = myGrid.HitTest(e.X, e.Y)
             linAnterior = Me.lineaPago
+            importeAnterior = importeIngresado
             ' HitTest gives Row -1 off the rows, for example on a header. Rows(-1) then throws,
             ' and the Catch puts lineaPago back.
             Me.lineaPago = myHitTest.Row
@@ -378,7 +380,7 @@ Partial Public Class CompraCOPIAconretencion
             importeIngresado = importeIngresado - Math.Round((CDec(importeFormaPago.Text) * CDec(cotizacion1.Text)) / CDec(TxtMoneda1.Text), canDecimalesRedondeoFormaPago)
 
             Call CalcularVuelto()
-            TxtMoneda37.TextoSQL(importeIngresado)
+            TxtMoneda33.TextoSQL(importeIngresado)
             ' The key is NUMTIPOPAGO. Other codes load no detail tab. Each flag is set only after
             ' its Selecciona call succeeds.
             Select Case Me.TextBox5.Text.Trim
@@ -395,6 +397,9 @@ Partial Public Class CompraCOPIAconretencion
             cmdEliminaFormaPago.Enabled = True
         Catch ex As Exception
             Me.lineaPago = linAnterior
+            importeIngresado = importeAnterior
+            modificarFormaPago = False
+            Call CalcularVuelto()
         Finally
             Me.TextBox5.Focus()
         End Try
