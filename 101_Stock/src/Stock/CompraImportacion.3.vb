@@ -116,12 +116,12 @@ Partial Public Class CompraImportacion
             TextBox24.Focus()
             Exit Sub
         End If
-        If CDec(TxtMoneda36.Text.Trim) = 0 Then
+        If TxtMoneda36.Text.Trim = "" OrElse CDec(TxtMoneda36.Text.Trim) = 0 Then
             Mensaje("Ingrese una cotizacion", WinPopup1)
             TxtMoneda36.Focus()
             Exit Sub
         End If
-        If CDec(TxtMoneda34.Text.Trim) = 0 Then
+        If TxtMoneda34.Text.Trim = "" OrElse CDec(TxtMoneda34.Text.Trim) = 0 Then
             Mensaje("Ingrese una cotizacion", WinPopup1)
             TxtMoneda34.Focus()
             Exit Sub
@@ -139,7 +139,7 @@ Partial Public Class CompraImportacion
         ' When editing, lineaPago keeps the index of the row being changed. Only a new line gets a
         ' fresh number.
         If modificarFormaPago = False Then
-            lineaPago = detFormaPago.Rows.Count + 1
+            lineaPago = Val(detFormaPago.Compute("MAX(LIN)", "").ToString) + 1
         End If
         cotizacion1.TextoSQL(CDec(TxtMoneda36.Text))
         cotizacion2.TextoSQL(CDec(TxtMoneda34.Text))
@@ -336,18 +336,23 @@ Partial Public Class CompraImportacion
         Else
             Dim linea As Integer
             Dim fila As DataRow
-            linea = detFormaPago.Rows.Count + 1
+            Dim maxLin As Object = detFormaPago.Compute("MAX(LIN)", "")
+            If IsDBNull(maxLin) Then
+                linea = 1
+            Else
+                linea = CInt(maxLin) + 1
+            End If
             fila = detFormaPago.NewRow
             fila("Lin") = linea
             detFormaPago.Rows.Add(fila)
 
-            detFormaPago.Rows(linea - 1)("CODTIPOPAGO") = CodTipoPago
-            detFormaPago.Rows(linea - 1)("NUMTIPOPAGO") = TipoPago
-            detFormaPago.Rows(linea - 1)("CODMONEDA") = codmoneda
-            detFormaPago.Rows(linea - 1)("NUMMONEDA") = Moneda
-            detFormaPago.Rows(linea - 1)("COTIZACION1") = cotizacion1.Text
-            detFormaPago.Rows(linea - 1)("COTIZACION2") = cotizacion2.Text
-            detFormaPago.Rows(linea - 1)("IMPORTE") = importeFormaPago.Text
+            fila("CODTIPOPAGO") = CodTipoPago
+            fila("NUMTIPOPAGO") = TipoPago
+            fila("CODMONEDA") = codmoneda
+            fila("NUMMONEDA") = Moneda
+            fila("COTIZACION1") = cotizacion1.Text
+            fila("COTIZACION2") = cotizacion2.Text
+            fila("IMPORTE") = importeFormaPago.Text
         End If
 
     End Sub
@@ -356,7 +361,7 @@ Partial Public Class CompraImportacion
         ' Linea_6 is one-based, hence the -1.
         TextBox5.Tag = detFormaPago.Rows(Linea_6 - 1)("CODTIPOPAGO")
         TextBox5.Text = detFormaPago.Rows(Linea_6 - 1)("NUMTIPOPAGO")
-        Label60.Text = detFormaPago.Rows(Linea_6 - 1)("DESTIPOPAGO")
+        Label60.Text = funcion.Descripcion_Tabla("DESTIPOPAGO", "TIPOPAGO", "NUMTIPOPAGO", detFormaPago.Rows(Linea_6 - 1)("NUMTIPOPAGO").ToString.Trim, EmpCodigo)
         TxtMoneda32.Text = detFormaPago.Rows(Linea_6 - 1)("IMPORTE")
         TextBox5.Focus()
         EstadoDetalle6 = 2
