@@ -446,6 +446,7 @@ Partial Public Class CompraImportacion
             MonedaCotizacionPago()
 
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             If TextBox24.Text = "" Then Mensaje("No existe una moneda predeterminada, por favor ingrese una", WinPopup1)
         End Try
