@@ -217,7 +217,7 @@ Partial Public Class CompraImportacion
         Me.NumNotaCredito = Me.TextBox33.Text
         Dim cont As Integer
         For cont = 0 To Me.dtNotaCredito.Rows.Count - 1
-            If Me.NumNotaCredito = dtNotaCredito.Rows(cont)("Numero") Then
+            If Me.NumNotaCredito = dtNotaCredito.Rows(cont)("Numero") AndAlso Not (Me.modificarNotaCredito AndAlso Me.dtNotaCredito.Rows(cont)("Linea") = Me.detFormaPago.Rows(Me.lineaPago)("LIN")) Then
                 Me.TabControl1.SelectedTab = Me.TabPage5
                 Mensaje("Ya ha ingresado este Número", Me.WinPopup1)
                 Me.TextBox33.Focus()
@@ -280,7 +280,7 @@ Partial Public Class CompraImportacion
         Me.TxtMoneda37.TextoSQL(vuelto)
 
         ' When there is change or an exact payment, nothing is owed.
-        If Me.vuelto >= 0 Then Me.diferencia = 0
+        If Me.diferencia < 0 Then Me.diferencia = 0
 
     End Sub
 
@@ -293,6 +293,7 @@ Partial Public Class CompraImportacion
         Dim senderGrid As DataGrid
         Dim ht As DataGrid.HitTestInfo
         Dim LineaActual As Integer
+        Dim descuentoIngresado As Decimal = 0
 
         Try
             ' While a line is being edited, a click only reselects that line. Another line can be
@@ -346,10 +347,11 @@ Partial Public Class CompraImportacion
 
             'Descuenta al importe ingresado la forma de pago seleccionada
             'para el nuevo calculo de vuelto y diferencia
-            Me.importeIngresado -= Math.Round((CDec(Me.importeFormaPago.Text) * CDec(Me.cotizacion1.Text) / CDec(Me.TxtMoneda1.Text)), Me.canDecimalesRedondeoFormaPago)
+            descuentoIngresado = Math.Round((CDec(Me.importeFormaPago.Text) * CDec(Me.cotizacion1.Text) / CDec(Me.TxtMoneda1.Text)), Me.canDecimalesRedondeoFormaPago)
+            Me.importeIngresado -= descuentoIngresado
 
             CalcularVuelto()
-            Me.TxtMoneda37.TextoSQL(Me.importeIngresado)
+            Me.TxtMoneda33.TextoSQL(Me.importeIngresado)
 
             ' The payment type code picks which detail to load. Setting the matching flag makes
             ' the next add update that detail instead of appending one, as MakeDatasetNotaCredito
@@ -370,6 +372,9 @@ Partial Public Class CompraImportacion
 
         Catch ex As Exception
             Me.lineaPago = LineaActual
+            Me.importeIngresado += descuentoIngresado
+            Me.modificarFormaPago = False
+            CalcularVuelto()
         Finally
             Me.TextBox5.Focus()
         End Try
