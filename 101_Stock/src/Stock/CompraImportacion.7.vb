@@ -37,25 +37,24 @@ Partial Public Class CompraImportacion
                 If (detGastoCompra.Rows(f).Item("CodMoneda") <> Val(TextBox6.Tag)) Then 'Si el Gasto tiene distinta moneda que comprobante de compra ?
                     ' Example: Importe 100 at Cotizacion1 3 over a purchase rate of 6 gives 50.
                     ' TxtMoneda1 must not be zero.
-                    ImpFluvial = CDec(detGastoCompra.Rows(f).Item("Importe")) * CDec(detGastoCompra.Rows(f).Item("Cotizacion1")) / CDec(TxtMoneda1.Text) '    Importe x Cotiz. del GASTO / COTIZ DE COMPRA
+                    ImpFluvial += CDec(detGastoCompra.Rows(f).Item("Importe")) * CDec(detGastoCompra.Rows(f).Item("Cotizacion1")) / CDec(TxtMoneda1.Text) '    Importe x Cotiz. del GASTO / COTIZ DE COMPRA
                 Else
-                    ImpFluvial = detGastoCompra.Rows(f).Item("Importe")
+                    ImpFluvial += CDec(detGastoCompra.Rows(f).Item("Importe"))
                 End If
                 CodGastoFluvial = detGastoCompra.Rows(f).Item("CodGasto")
             End If
 
             If (detGastoCompra.Rows(f).Item("AfectaCosto") = True And detGastoCompra.Rows(f).Item("Gasto") = "15") Then 'GASTO AFECTA AL COSTO 
                 If (detGastoCompra.Rows(f).Item("CodMoneda") <> Val(TextBox6.Tag)) Then 'Si el Gasto tiene distinta moneda que comprobante de compra ?
-                    impTerrestre = CDec(detGastoCompra.Rows(f).Item("Importe")) * CDec(detGastoCompra.Rows(f).Item("Cotizacion1")) / CDec(TxtMoneda1.Text) '    Importe x Cotiz. del GASTO / COTIZ DE COMPRA
+                    impTerrestre += CDec(detGastoCompra.Rows(f).Item("Importe")) * CDec(detGastoCompra.Rows(f).Item("Cotizacion1")) / CDec(TxtMoneda1.Text) '    Importe x Cotiz. del GASTO / COTIZ DE COMPRA
                 Else
-                    impTerrestre = detGastoCompra.Rows(f).Item("Importe")
+                    impTerrestre += CDec(detGastoCompra.Rows(f).Item("Importe"))
                 End If
                 CodGastoTerrestre = detGastoCompra.Rows(f).Item("CodGasto")
             End If
 
-            ' This is recomputed on every pass. After the loop it holds only the last code "1"
-            ' amount plus the last code "15" amount; earlier rows with the same code are not
-            ' added.
+            ' This is recomputed on every pass. After the loop it holds the sum of all code "1"
+            ' amounts plus the sum of all code "15" amounts.
             impTerrestreT = impTerrestre + ImpFluvial
 
 
@@ -100,8 +99,8 @@ Partial Public Class CompraImportacion
                             impTerrestreG += CDec(detGastoCompra.Rows(i).Item("Importe"))
                         End If
                         ' Every partial expense is summed into impTerrestreG, but only the code of
-                        ' the last one is kept. Its product list decides which products share that
-                        ' sum.
+                        ' the last one is kept. Each partial expense is spread over its own product
+                        ' list by CostoVariosProducto.
                         CodProdVarios = detGastoCompra.Rows(i).Item("CodGasto") 'CUENTA DEL VARIOS 
                     End If
                 End If
@@ -164,7 +163,7 @@ Partial Public Class CompraImportacion
                     costPlacas = CDec(Math.Round(((totImp * porcPlacas) / 100) / detCompra.Rows(i).Item("Cantidad"), 10))
                     '********************************************************************************
                     '****************************************** VARIOS ******************************
-                    costVario = CDec(Math.Round(Math.Round(impTerrestreG * porcVarios / 100, 5) / detCompra.Rows(i).Item("Cantidad"), 10))
+                    costVario = CDec(Math.Round(CostoVariosProducto(i, cantPR) / detCompra.Rows(i).Item("Cantidad"), 10))
                     '********************************************************************************
 
                     'actualiza el costo de la importacion en la compra detalle 
@@ -191,6 +190,41 @@ Partial Public Class CompraImportacion
             Next
         End If
     End Sub
+
+    Private Function CostoVariosProducto(ByVal indice As Integer, ByVal cantPR As Integer) As Decimal
+        Dim total As Decimal = 0
+        Dim g, p, k As Integer
+        For g = 0 To detGastoCompra.Rows.Count - 1
+            Dim cantSR As Integer = 0
+            Dim vinculado As Boolean = False
+            For p = 0 To detProductos.Rows.Count - 1
+                If detProductos.Rows(p).Item("CodGasto") = detGastoCompra.Rows(g).Item("CodGasto") Then
+                    cantSR = cantSR + 1
+                    If detProductos.Rows(p).Item("CodProducto") = detCompra.Rows(indice).Item("CodProducto") Then vinculado = True
+                End If
+            Next
+            If (vinculado And detGastoCompra.Rows(g).Item("AfectaCosto") = True And cantSR < cantPR And detGastoCompra.Rows(g).Item("Gasto") <> "3") Then
+                Dim importe As Decimal = CDec(detGastoCompra.Rows(g).Item("Importe"))
+                If (detGastoCompra.Rows(g).Item("CodMoneda") <> Val(TextBox6.Tag)) Then
+                    importe = importe * CDec(detGastoCompra.Rows(g).Item("Cotizacion1")) / CDec(TxtMoneda1.Text)
+                End If
+                Dim baseVarios As Decimal = 0
+                For k = 0 To detCompra.Rows.Count - 1
+                    If (detCompra.Rows(k).Item("ActualizarStock") = 1) Then
+                        For p = 0 To detProductos.Rows.Count - 1
+                            If detProductos.Rows(p).Item("CodGasto") = detGastoCompra.Rows(g).Item("CodGasto") And detProductos.Rows(p).Item("CodProducto") = detCompra.Rows(k).Item("CodProducto") Then
+                                baseVarios = baseVarios + CDec(detCompra.Rows(k).Item("Exenta")) + CDec(detCompra.Rows(k).Item("Gravada"))
+                                Exit For
+                            End If
+                        Next
+                    End If
+                Next
+                Dim porc As Decimal = Math.Round((CDec(detCompra.Rows(indice).Item("Exenta")) + CDec(detCompra.Rows(indice).Item("Gravada"))) * 100 / baseVarios, 2)
+                total = total + Math.Round(importe * porc / 100, 5)
+            End If
+        Next
+        Return total
+    End Function
 
     ''' <summary>
     ''' Unlike CostoDeImportacion, this adds every expense that affects cost, whatever its code or
