@@ -24,7 +24,7 @@ Partial Public Class CompraPorRubro
 
                 ' On the dashed form, positions 8 to 14 are the last seven digits. In the example
                 ' above that is 0001234, and a value of all zeros is rejected.
-                If txtNroComprobante.Text.Substring(8, 7) = "0000000" Then
+                If txtNroComprobante.Text.Length >= 15 AndAlso txtNroComprobante.Text.Substring(8, 7) = "0000000" Then
                     Mensaje("El numero de comprobante no puedeser cero (0)")
                     txtNroComprobante.Focus()
                     Exit Sub
@@ -320,13 +320,13 @@ Partial Public Class CompraPorRubro
 
                 ' Child rows are removed before the COMPRAS header. A zero count only shows a
                 ' message, and the later deletes still run.
-                If funcion.EjecutarConsultaRapida("delete from COMPRASCHEQUESEMITIDOS where CODCOMPRA = " & _codcompra) = 0 Then
-                    Mensaje("No se eliminaron cheques de esta compra")
-                End If
-
                 If funcion.EjecutarConsultaRapida(coddebito) = 0 Then
                     Mensaje("No se eliminaron cheques de esta compra")
 
+                End If
+
+                If funcion.EjecutarConsultaRapida("delete from COMPRASCHEQUESEMITIDOS where CODCOMPRA = " & _codcompra) = 0 Then
+                    Mensaje("No se eliminaron cheques de esta compra")
                 End If
 
                 If funcion.EjecutarConsultaRapida("delete from COMPRASFORMAPAGO where CODCOMPRA = " & _codcompra) = 0 Then
