@@ -28,7 +28,7 @@ Partial Public Class CompraPorRubro
             End If
 
             Dim TotalCompra As Integer = totalExenta + totalGravada + totalIva
-            Dim Cotizacion As Integer = Convert.ToInt32(funcion.ConsultarDatoRapido("select top(1) cast(FACTORVENTA as numeric) from cotizacion where CODMONEDA = 2 order by FECGRA "))
+            Dim Cotizacion As Integer = Convert.ToInt32(funcion.ConsultarDatoRapido("select top(1) cast(FACTORVENTA as numeric) from cotizacion where CODMONEDA = 2 order by FECGRA desc "))
 
 
             Dim consulta As String = ""
