@@ -59,6 +59,10 @@ Partial Public Class CompraPorRubro
 
                 cantidad = Val(txtEfeExenta.Text.Replace(".", "")) + Val(txtEfeGravada5.Text.Replace(".", "")) + Val(txtEfeGravada10.Text.Replace(".", ""))
                 Dim importeCheque As Integer = Val(txtCheExenta.Text.Replace(".", "")) + Val(txtCheGravada5.Text.Replace(".", "")) + Val(txtCheGravada10.Text.Replace(".", ""))
+                If tipoImpuesto <> "2" Then 'cuando no es incluido el IVA no esta sumado en los importes gravados
+                    cantidad = cantidad + Val(txtEfeIVA5.Text.Replace(".", "")) + Val(txtEfeIVA10.Text.Replace(".", ""))
+                    importeCheque = importeCheque + Val(txtCheIVA5.Text.Replace(".", "")) + Val(txtCheIVA10.Text.Replace(".", ""))
+                End If
                 'se guarda solo efectivo
                 If rdbAmbos.Checked = True Then
                     chequeEmitido = True
@@ -110,6 +114,16 @@ Partial Public Class CompraPorRubro
                             Mensaje("No se pudo modificar la forma de pago EFECTIVO!")
                             Return False
                         End If
+                    End If
+                    'si antes tenia cheque, se deja en cero
+                    If CantidadCheque <> 0 Then
+                        Dim _sqlChe = modificar
+                        _sqlChe = _sqlChe.Replace("@a", "2").Replace("@c", "0")
+                        If funcion.EjecutarConsultaRapida(_sqlChe) = 0 Then
+                            Mensaje("No se pudo modificar la forma de pago CHEQUE!")
+                            Return False
+                        End If
+                        funcion.Tabla_Parametros("update DEBITOS set IMPORTE = 0, FECGRA = getdate() where CODDEBITO IN (select CODDEBITO from COMPRASCHEQUESEMITIDOS where CODCOMPRA = @codcompra); update COMPRASCHEQUESEMITIDOS set IMPORTE = 0 where codcompra = @codcompra", "@codcompra", _codcompra)
                     End If
                 ElseIf rdbCheques.Checked = True Then
                     chequeEmitido = True
