@@ -237,9 +237,6 @@ Partial Public Class CompraPorRubro2
                 rdbAmbos.Focus()
             End If
         End If
-        If ls_KeyAscii = 38 Then
-            txtNumZona.Focus()
-        End If
         If ls_KeyAscii = 0 Then
             e.Handled = True
         End If
@@ -263,9 +260,6 @@ Partial Public Class CompraPorRubro2
             ElseIf rdbAmbos.Checked = True Then
                 rdbAmbos.Focus()
             End If
-        End If
-        If ls_KeyAscii = 38 Then
-            txtNumZona.Focus()
         End If
         If ls_KeyAscii = 0 Then
             e.Handled = True
@@ -294,12 +288,19 @@ Partial Public Class CompraPorRubro2
                 txtNroCheque.Focus()
             End If
         End If
-        If ls_KeyAscii = 38 Then
-
-            rdbIncluido.Focus()
-        End If
         If ls_KeyAscii = 0 Then
             e.Handled = True
+        End If
+    End Sub
+    Private Sub rdbArriba_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles rdbDesglozado.PreviewKeyDown, rdbIncluido.PreviewKeyDown, rdbEfectivo.PreviewKeyDown
+        ' Up is taken as an input key so the form does not also move focus between options.
+        If e.KeyCode = Keys.Up Then
+            e.IsInputKey = True
+            If sender Is rdbEfectivo Then
+                rdbIncluido.Focus()
+            Else
+                txtNumZona.Focus()
+            End If
         End If
     End Sub
     Private Sub rdbCheques_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles rdbCheques.KeyPress
