@@ -21,7 +21,7 @@ Partial Public Class CompraPorRubro2
             impuesto = "2"
          End If
          Dim TotalExenta As Long = Val(txtEfeExenta.Text.Replace(".", "")) + Val(txtCheExenta.Text.Replace(".", ""))
-         Dim TotalGravada As Integer = Val(txtEfeGravada5.Text.Replace(".", "")) + Val(txtEfeGravada10.Text.Replace(".", "")) + Val(txtCheGravada5.Text.Replace(".", "")) + Val(txtCheGravada10.Text.Replace(".", ""))
+         Dim TotalGravada As Long = Val(txtEfeGravada5.Text.Replace(".", "")) + Val(txtEfeGravada10.Text.Replace(".", "")) + Val(txtCheGravada5.Text.Replace(".", "")) + Val(txtCheGravada10.Text.Replace(".", ""))
          Dim TotalIVa As Integer = Val(txtEfeIVA5.Text.Replace(".", "")) + Val(txtEfeIVA10.Text.Replace(".", "")) + Val(txtCheIVA5.Text.Replace(".", "")) + Val(txtCheIVA10.Text.Replace(".", ""))
 
          If impuesto = "2" Then
@@ -29,7 +29,7 @@ Partial Public Class CompraPorRubro2
          End If
          Dim TotalCompra As Long = TotalExenta + TotalGravada + TotalIVa
 
-         Dim CotizacionVenta As Integer = Convert.ToInt32(Funcion.ConsultarDatoRapido("select top(1) cast(FACTORVENTA as numeric) from cotizacion where CODMONEDA = 2 order by FECGRA "))
+         Dim CotizacionVenta As Integer = Convert.ToInt32(Funcion.ConsultarDatoRapido("select top(1) cast(FACTORVENTA as numeric) from cotizacion where CODMONEDA = 2 order by FECGRA desc "))
 
          Dim sql As String = ""
          sql = " insert into compras(CODCOMPRA, CODPROVEEDOR, NROTIMBRADO, CODCOMPROBANTE, NUMCOMPRA," & vbNewLine & _
@@ -48,8 +48,12 @@ Partial Public Class CompraPorRubro2
 
             sql_ = "insert into COMPRASFORMAPAGO(CODPAGO, CODCOMPRA, CODTIPOPAGO, CODMONEDA, COTIZACION1, COTIZACION2, IMPORTE, CODEGRESO) values (@p, " & _codcompra & ", @a, 1, 1, @b, @c, NULL) "
 
-            Dim montoEfectivo As Integer = Val(txtEfeExenta.Text.Replace(".", "")) + Val(txtEfeGravada5.Text.Replace(".", "")) + Val(txtEfeGravada10.Text.Replace(".", ""))
+            Dim montoEfectivo As Long = Val(txtEfeExenta.Text.Replace(".", "")) + Val(txtEfeGravada5.Text.Replace(".", "")) + Val(txtEfeGravada10.Text.Replace(".", ""))
             Dim montoCheque As Long = Val(txtCheExenta.Text.Replace(".", "")) + Val(txtCheGravada5.Text.Replace(".", "")) + Val(txtCheGravada10.Text.Replace(".", ""))
+            If impuesto = "1" Then
+               montoEfectivo = montoEfectivo + Val(txtEfeIVA5.Text.Replace(".", "")) + Val(txtEfeIVA10.Text.Replace(".", ""))
+               montoCheque = montoCheque + Val(txtCheIVA5.Text.Replace(".", "")) + Val(txtCheIVA10.Text.Replace(".", ""))
+            End If
 
             If rdbAmbos.Checked Then
 
