@@ -83,8 +83,10 @@ siguiente:
             txtCheGravada10.Text = PonerPuntos(Val(funcion.ConsultarDatoRapido("SELECT CAST(COSTOUNITARIO AS NUMERIC) FROM COMPRASDETALLE CD JOIN COMPRAS C ON C.CODCOMPRA = CD.CODCOMPRA WHERE C.CODCOMPRA = " & _codcompra & " AND CD.CODPRODUCTO = 44")).ToString)
 
 
-            txtCheGravada5.Text = Math.Round(CDbl(txtCheGravada5.Text) * 1.05, 0)
-            txtCheGravada10.Text = Math.Round(CDbl(txtCheGravada10.Text) * 1.1, 0)
+            If ti = "2" Then
+                txtCheGravada5.Text = Math.Round(CDbl(txtCheGravada5.Text) * 1.05, 0)
+                txtCheGravada10.Text = Math.Round(CDbl(txtCheGravada10.Text) * 1.1, 0)
+            End If
 
 
             txtNumBanco_Validated(Nothing, Nothing)
