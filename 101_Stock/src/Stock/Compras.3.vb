@@ -68,9 +68,12 @@ Namespace stock
             ' also runs in the same pass, clearing the fields and returning to the instalment
             ' number.
             If textfocus2.Text = "linea" Then
-                agregarNuevaCuota()
-                textfocus2.Text = "agregarcuotas()"
-                textfocus2.Focus()
+                If agregarNuevaCuota() Then
+                    textfocus2.Text = "agregarcuotas()"
+                    textfocus2.Focus()
+                Else
+                    textfocus2.Text = ""
+                End If
             End If
             If textfocus2.Text = "agregarcuotas()" Then
                 agregarcuotas()
@@ -229,6 +232,7 @@ Namespace stock
 
 
             MakeTotalesPaganzas()
+            Return True
         End Function
 
 
@@ -239,6 +243,8 @@ Namespace stock
             myDataSet2 = New DataSet
             MakeTableFpago()
             limpiardetallepago()
+            Linea_2 = 0
+            EstadoDetalle2 = 0
 
             Dim i As Integer ' Se usa para realizar un ciclo con la cantidad de coutas
 
