@@ -254,6 +254,7 @@ Partial Public Class Compras
                 Call MakeDatasetCheque()
             Next
         Catch dt As Exception
+            Mensaje("No se pudieron cargar todos los Cheques: " & dt.Message)
         Finally
             ' The style and grid are rebuilt even if loading stops partway, so the rows read so
             ' far are still shown.
@@ -421,7 +422,7 @@ Partial Public Class Compras
         Dim row As DataRow = dtCheque.Rows.Find(detFormaPago.Rows(lineaPago).Item("LIN"))
         TextBox30.Tag = row.Item("CodBanco")
         TextBox30.Text = Descripcion_Tabla("NUMBANCO", "BANCO", "CODBANCO", TextBox30.Tag, Principal.EmpCodigo)
-        Label55.Text = row.Item("Banco")
+        Label67.Text = row.Item("Banco")
         TextBox29.Text = row.Item("Cuenta")
         ' The account number is put inside a condition string, so single quotes are doubled to
         ' keep the literal closed. CODBANCO is given as the last column name so the bank code is
@@ -452,6 +453,7 @@ Partial Public Class Compras
                 Call MakeDatasetTarjeta()
             Next
         Catch dt As Exception
+            Mensaje("No se pudieron cargar todas las Tarjetas: " & dt.Message)
         Finally
             Call MakeStyleTarjeta()
             Call MostrarDataGridFormaPago()
@@ -554,10 +556,12 @@ Partial Public Class Compras
         Dim i As Integer
         For i = 0 To dtTarjeta.Rows.Count - 1 Step 1
             ' A card counts as a duplicate only when both the card type code and the number match.
-            If CodTarjeta = dtTarjeta.Rows(i).Item("CodTarjeta") Then
+            ' When editing, the card being edited is left out of the check.
+            If (modificarTarjeta = False OrElse detFormaPago.Rows(lineaPago).Item("LIN") <> dtTarjeta.Rows(i).Item("Linea")) AndAlso CodTarjeta = dtTarjeta.Rows(i).Item("CodTarjeta") Then
                 If Tarjeta = dtTarjeta.Rows(i).Item("Numero") Then
                     Me.TabControl1.SelectedTab = Me.TabPage4
                     Mensaje("Ya ha ingresado esta Tarjeta")
+                    aceptar = False
                     TextBox31.Focus()
                     Exit Sub
                 End If
