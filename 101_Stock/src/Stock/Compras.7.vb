@@ -78,9 +78,11 @@ Partial Public Class Compras
             NumNotaCredito = TextBox33.Text
         End If
         For x = 0 To dtNotaCredito.Rows.Count - 1
+            If modificarNotaCredito = True AndAlso detFormaPago.Rows(lineaPago)("LIN") = dtNotaCredito.Rows(x)("Linea") Then Continue For
             If NumNotaCredito = dtNotaCredito.Rows(x)("Numero") Then
                 TabControl1.SelectedTab = TabPage5
                 Mensaje("Ya ha ingresado este Número")
+                aceptar = False
                 TextBox33.Focus()
                 Exit Sub
             End If
@@ -129,6 +131,8 @@ Partial Public Class Compras
 #Region "EVENTOS DE FORMULARIO"
     Private Sub dgFormaPago_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dgFormaPago.MouseUp
         Dim lineaAnterior As Integer
+        Dim modificarAnterior As Boolean = modificarFormaPago
+        Dim importeAnterior As Decimal = importeIngresado
         Try
             If modificarFormaPago = True Then
                 dgFormaPago.Select(lineaPago)
@@ -166,7 +170,7 @@ Partial Public Class Compras
             importeIngresado -= Math.Round((CDec(importeFormaPago.Text) * CDec(cotizacion1.Text)) / CDec(TxtMoneda1.Text), canDecimalesRedondeo)
 
             CalcularVuelto()
-            TxtMoneda37.TextoSQL(importeIngresado)
+            TxtMoneda33.TextoSQL(importeIngresado)
 
             Select Case TextBox17.Text.Trim
                 Case "CHE"
@@ -183,6 +187,10 @@ Partial Public Class Compras
             cmdEliminaFormaPago.Enabled = True
         Catch ex As Exception
             lineaPago = lineaAnterior
+            modificarFormaPago = modificarAnterior
+            importeIngresado = importeAnterior
+            CalcularVuelto()
+            TxtMoneda33.TextoSQL(importeIngresado)
         Finally
             TextBox17.Focus()
         End Try
