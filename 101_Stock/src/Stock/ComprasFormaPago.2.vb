@@ -67,15 +67,13 @@ Partial Public Class ComprasFormaPago
 
                 If miNode.Attributes.GetNamedItem("key").Value = "CompraColor1" Then
 
-                    ' Color.FromName gives a colour with all ARGB components zero for a name it
-                    ' does not know.
-                    TopLeftColor.Color = Color.FromName(miNode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(miNode.Attributes.GetNamedItem("value").Value.ToString)
 
                 End If
 
                 If miNode.Attributes.GetNamedItem("key").Value = "CompraColor2" Then
 
-                    BottomRightColor.Color = Color.FromName(miNode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(miNode.Attributes.GetNamedItem("value").Value.ToString)
 
                 End If
 
