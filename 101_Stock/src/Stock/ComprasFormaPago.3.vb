@@ -603,7 +603,7 @@ Partial Public Class ComprasFormaPago
         Select Case e.KeyCode
 
             Case Keys.Up
-                TextBox5.Focus()
+                TextBox2.Focus()
             Case Keys.Down
                 TxtMoneda36.Focus()
         End Select
