@@ -370,7 +370,7 @@ Partial Public Class ComprasImportacion
                 AgregarNuevoPorcentaje()
             End While
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             dr.Close()
             MakeDataStylePorcentajePrecio()
