@@ -99,8 +99,12 @@ Partial Public Class ComprasImportacion
             totalAux = total2 + Total5 + imp + totaltotal
         End If
         TxtMoneda27.TextoSQL(TxtMoneda27.Text)
-        ' The factor is rounded to 4 decimals. A zero total makes the Decimal division throw.
-        factor2 = Math.Round(totalAux / total, 4)
+        ' The factor is rounded to 4 decimals. A zero total leaves the factor at 1.
+        If total <> 0 Then
+            factor2 = Math.Round(totalAux / total, 4)
+        Else
+            factor2 = 1
+        End If
 
         For countp = 1 To detCompra.Rows.Count
             ' TextBox10.Tag is reused to hold the current row's currency. After the loop it holds
@@ -168,13 +172,13 @@ Partial Public Class ComprasImportacion
         Else
             gastoCompra = CDec(TxtMoneda12.Text)
             total5 = CDec(TxtMoneda10.Text)
-            gastoCompra = gastoCompra - total5
+            gastoCompra = gastoCompra + total5
         End If
         TxtMoneda27.Text = gastoCompra + total
         TxtMoneda27.TextoSQL(TxtMoneda27.Text)
         totaltotal = gastoCompra + total
         ' Example: base 1000, expenses 100 gives 1.1. A zero base makes the division throw.
-        factor = Math.Round(totaltotal / gastoCompra, 4)
+        factor = Math.Round(totaltotal / tot, 4)
         Dim decimales As Integer
         Dim cantdecimales As String
         Dim totalAux2, costoprorrateado As Decimal
@@ -250,9 +254,9 @@ Partial Public Class ComprasImportacion
                 Dim discont As Long
 
                 'datos del producto
-                discont = sentFuncion.Validar_Tabla("DISCONTINUADO", "PRODUCTOS", "CODIGOBARRA", TextBox1.Text, Principal.EmpCodigo, True)
+                discont = sentFuncion.Validar_Tabla("DISCONTINUADO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo, True)
                 If discont = 1 Then
-                    MessageBox.Show("Este producto está discontinuado desde " & sentFuncion.Obtener_Fecha("FECHADISCONTINUADO", "PRODUCTOS", "CODIGOBARRA", TextBox1.Text, Principal.EmpCodigo), "Producto Discontinuado")
+                    MessageBox.Show("Este producto está discontinuado desde " & sentFuncion.Obtener_Fecha("FECHADISCONTINUADO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo), "Producto Discontinuado")
                 End If
                 Dim ds2 As New DataSet
                 TextBox9.Tag = codarti
@@ -394,6 +398,9 @@ Partial Public Class ComprasImportacion
     ''' the previous choice. Totals are always recomputed afterwards.
     ''' </summary>
     Private Sub txtmoneda10_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMoneda10.Validated
+        If TxtMoneda10.Text = "" Then
+            TxtMoneda10.Text = 0
+        End If
         If TxtMoneda10.Text > 0 Then
             afectatotalProrrateo = True
             Dim frm As New frmMensajeSiNo
