@@ -189,9 +189,11 @@ Partial Public Class ComprasImportacion
                 Mensaje("La suma de los importes no coinciden con el total de la factura")
                 CargarFormaPago = 2
                 NumericUpDown1.Focus()
+            Else
+                CargarFormaPago = 3
             End If
-            ' The panel closes only when CargarFormaPago is already 3. This handler sets it to 2
-            ' on a mismatch but never sets it to 3.
+            ' The panel closes only when CargarFormaPago is 3. This handler sets it to 2
+            ' on a mismatch and to 3 when the totals match.
             If CargarFormaPago = 3 Then
                 Panel1.Visible = False
                 HabilitarPaneles()
