@@ -494,6 +494,7 @@ Partial Public Class ComprasImportacion
                 For Lin = 0 To detGastoCompra.Rows.Count - 1
                     detGastoCompra.Rows(Lin).Item("Lin") = Lin + 1
                 Next
+                MakeTotalesGastos()
 
                 EstadoDetalle4 = 0
             Else
@@ -523,7 +524,7 @@ Partial Public Class ComprasImportacion
 
         TextBox16.Tag = detGastoCompra.Rows(Linea_4 - 1).Item("CodGasto")
         TextBox16.Text = detGastoCompra.Rows(Linea_4 - 1).Item("Gasto")
-        Label41.Text = sentFuncion.Descripcion_Tabla("DESGASTO", "GASTOCOMPRA", "CODGASTO", TextBox16.Tag, EmpCodigo, True)
+        Label41.Text = sentFuncion.Descripcion_Tabla("DESTIPOGASTODET", "TIPOGASTODET", "CODTIPOGASTODET", TextBox16.Tag, EmpCodigo, True)
 
         TextBox17.Tag = detGastoCompra.Rows(Linea_4 - 1).Item("CodMoneda")
         TextBox17.Text = detGastoCompra.Rows(Linea_4 - 1).Item("Moneda")
