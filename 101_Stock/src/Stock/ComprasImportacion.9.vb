@@ -25,20 +25,18 @@ Partial Public Class ComprasImportacion
             Exit Sub
         End If
 
-        ' While a loaded line is being edited (EstadoDetalle5 = 2) the duplicate check is skipped,
-        ' because that line's own TIPOCLIENTE would match itself.
-        If EstadoDetalle5 <> 2 Then
-            For Fila = 0 To detPorcentajePrecio.Rows.Count - 1
-                ' Option Compare Text makes this comparison case-insensitive, so "a" and "A" count
-                ' as the same customer type.
-                If detPorcentajePrecio.Rows(Fila).Item("TIPOCLIENTE") = TextBox18.Text Then
-                    Mensaje("Este tipo de Cliente ya ha sido ingresado")
-                    ' A duplicate runs the same follow-up as after an add, but no row is added.
-                    AgregarNuevoPorcentaje()
-                    Exit Sub
-                End If
-            Next
-        End If
+        ' While a loaded line is being edited (EstadoDetalle5 = 2) that line is left out of the
+        ' duplicate check, because its own TIPOCLIENTE would match itself.
+        For Fila = 0 To detPorcentajePrecio.Rows.Count - 1
+            ' Option Compare Text makes this comparison case-insensitive, so "a" and "A" count
+            ' as the same customer type.
+            If (EstadoDetalle5 <> 2 OrElse Fila <> Linea_5 - 1) AndAlso detPorcentajePrecio.Rows(Fila).Item("TIPOCLIENTE") = TextBox18.Text Then
+                Mensaje("Este tipo de Cliente ya ha sido ingresado")
+                ' A duplicate runs the same follow-up as after an add, but no row is added.
+                AgregarNuevoPorcentaje()
+                Exit Sub
+            End If
+        Next
 
         MakeDataSetPorcentajePrecio()
         MakeDataStylePorcentajePrecio()
@@ -80,7 +78,7 @@ Partial Public Class ComprasImportacion
                     detPorcentajePrecio.Rows(i)("Lin") = i + 1
                 Next
 
-                ' Leaving edit mode means the next add runs the duplicate check again.
+                ' Leaving edit mode means the next add checks every row for duplicates again.
                 EstadoDetalle5 = 0
 
             Else
