@@ -427,6 +427,7 @@ Public Class AnularNotaCredito
         Dim timbrado As String = ""
         Dim resultadoConsulta As JalreNix.ReEnvio_ReConsulta
         dtNC = sentDevolucion.DtNC(Val(TextBox4.Tag))
+        sucursal = dtCabecera.Rows(0)("CODSUCURSAL")
         diasvenc = Math.Ceiling(diasvenc / 60 / 24)
         If dtNC.Rows.Count > 0 Then
             Dim i As Integer = 0
