@@ -330,9 +330,10 @@ AND VE.NUMREMISION = '" & TextBox4.Text.Replace("'", "''") & "'")
                         If anularComprobante Then
                             Dim numRemision As String = TextBox4.Text
                             Dim codCliente As Long = CLng(Label12.Tag)
+                            Dim codVenta As Long = Val(TextBox4.Tag)
                             Dim tarea As New Task(Sub()
                                                       Try
-                                                          EnviarCorreoAnulacion(CLng(sentFuncion.ExecuteScalar("SELECT dbo.FN_TRAERCODIGOREMISION('" & numRemision.Replace("'", "''") & "'," & TextBox4.Tag & ")")), cdc, NotaRemisionDE.getDatosTabla(True).codComprobanteSet, codCliente)
+                                                          EnviarCorreoAnulacion(CLng(sentFuncion.ExecuteScalar("SELECT dbo.FN_TRAERCODIGOREMISION('" & numRemision.Replace("'", "''") & "'," & codVenta & ")")), cdc, NotaRemisionDE.getDatosTabla(True).codComprobanteSet, codCliente)
                                                       Catch ex As Exception
                                                       End Try
                                                   End Sub)
