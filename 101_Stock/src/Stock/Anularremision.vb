@@ -437,7 +437,7 @@ Partial Public Class AnularRemision
 
 
                     codComprobante = CInt(funcion.Descripcion_Tabla("CODCOMPROBANTE", "REMISION", "CODREMISION =" & TextBox4.Tag & " -----", 1, 1, True))
-                    electronico = CInt(funcion.Descripcion_Tabla("ELECTRONICO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", codComprobante, 1, True))
+                    electronico = CInt(funcion.Descripcion_Tabla("ELECTRONICO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", codComprobante, EmpCodigo, True))
 
                     If electronico <> 0 Then 'true
                         cdc = funcion.Descripcion_Tabla("CDC", "REMISIONDE", ("CODREMISION =" & TextBox4.Tag & " -----"), 1, 1, True)
