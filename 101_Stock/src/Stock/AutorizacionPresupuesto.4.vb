@@ -481,9 +481,7 @@ Partial Public Class AutorizacionPresupuesto
             If TextBox5.Text = "" Then
                 Mensaje("La fecha del comprobante no puede quedar en blanco")
                 TextBox5.Focus()
-            End If
-
-            If IsDate(TextBox5.Text) = True Then
+            ElseIf IsDate(TextBox5.Text) = True Then
                 ' The round trip through CDate rewrites the text in the current culture's date
                 ' format.
                 TextBox5.Text = CDate(TextBox5.Text)
