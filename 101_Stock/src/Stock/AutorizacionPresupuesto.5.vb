@@ -256,6 +256,7 @@ Partial Public Class AutorizacionPresupuesto
                     End If
                 End If
             End If
+            ACCESO.Dispose()
         Else
             Mensaje("No puede autorizar el presupuesto porque se encuentra en estado " & Label6.Text)
         End If
@@ -278,6 +279,7 @@ Partial Public Class AutorizacionPresupuesto
                     End If
                 End If
             End If
+            ACCESO.Dispose()
         Else
             Mensaje("No puede rechazar el presupuesto porque se encuentra en estado " & Label6.Text)
         End If
@@ -336,7 +338,8 @@ Partial Public Class AutorizacionPresupuesto
                     Mensaje("Número de Comprobante no Existe..!!!")
                     TextBox4.Focus()
                 Else
-                    AsignarDataBindsBuscar(TextBox1.Text)
+                    TextBox1.Text = Res
+                    AsignarDataBindsBuscar(Res)
                     CargarDatos = True
                     CargarDetalle()
                 End If
