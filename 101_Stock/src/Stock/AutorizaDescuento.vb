@@ -254,6 +254,11 @@ Partial Public Class AutorizaDescuento
             TextBox4.Focus()
             Exit Sub
         End If
+        If TxtMoneda2.ValorDecimal > PorcientoDescuento Then
+            Mensaje("El total de descuento no puede exceder el limite de descuentos a conceder")
+            TxtMoneda1.Focus()
+            Exit Sub
+        End If
 
             If Me.cmdGrabar.Text = "&Grabar" Then
                 If sentDetallePc.ModificarDescuento(Principal.EmpCodigo, TextBox4.Tag, TextBox1.Text, TextBox5.Tag, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, Principal.UsuCodigo) Then
@@ -459,10 +464,10 @@ Partial Public Class AutorizaDescuento
 
             If sentDetallePc.ActivoDetPc_sincomprobante(TextBox1.Text.Trim, TextBox4.Tag, Principal.EmpCodigo) Then
 
-                TextBox5.Tag = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "DETPC", "IP", TextBox1.Text, Principal.EmpCodigo & " AND CODSUCURSAL = " & Principal.SucCodigo & " AND ACTIVO=1", True)
+                TextBox5.Tag = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "DETPC", "IP", TextBox1.Text, Principal.EmpCodigo & " AND CODSUCURSAL = " & TextBox4.Tag & " AND ACTIVO=1", True)
                 TextBox5.Text = sentFuncion.Descripcion_Tabla("NUMTIPOCOMPRO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", TextBox5.Tag, Principal.EmpCodigo, True)
                 Label13.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox5.Text, Principal.EmpCodigo, True)
-                totaldes = sentFuncion.TraeImporte("TOTALDESCUENTO", "DETPC", "IP", TextBox1.Text, Principal.EmpCodigo & " AND CODCOMPROBANTE = " & TextBox5.Tag & " AND CODSUCURSAL = " & Principal.SucCodigo & " ")
+                totaldes = sentFuncion.TraeImporte("TOTALDESCUENTO", "DETPC", "IP", TextBox1.Text, Principal.EmpCodigo & " AND CODCOMPROBANTE = " & TextBox5.Tag & " AND CODSUCURSAL = " & TextBox4.Tag & " ")
                 TxtMoneda2.TxtMonedaDecimales = Principal.CANDECIMALESIMPORTE
                 TxtMoneda2.Text = totaldes
                 TxtMoneda2.TextoSQL(TxtMoneda2.Text)
@@ -566,7 +571,7 @@ Partial Public Class AutorizaDescuento
 
 
             If sentDetallePc.ActivoDetPc(TextBox1.Text.Trim, TextBox4.Tag, Principal.EmpCodigo, TextBox5.Tag) Then
-                totaldes = sentFuncion.TraeImporte("TOTALDESCUENTO", "DETPC", "IP", TextBox1.Text, Principal.EmpCodigo & " AND CODCOMPROBANTE = " & TextBox5.Tag & " AND CODSUCURSAL = " & Principal.SucCodigo & " ")
+                totaldes = sentFuncion.TraeImporte("TOTALDESCUENTO", "DETPC", "IP", TextBox1.Text, Principal.EmpCodigo & " AND CODCOMPROBANTE = " & TextBox5.Tag & " AND CODSUCURSAL = " & TextBox4.Tag & " ")
 
                 TxtMoneda1.Focus()
             Else
@@ -618,11 +623,11 @@ Partial Public Class AutorizaDescuento
         porcientoIngresado = TxtMoneda1.Text
         'validar que el porciento sea menor o igual al limite a conceder
 
-        totaldes = sentFuncion.TraeImporte("TOTALDESCUENTO", "DETPC", "IP", TextBox1.Text, Principal.EmpCodigo & " AND CODCOMPROBANTE = " & TextBox5.Tag & " AND CODSUCURSAL = " & Principal.SucCodigo & " ")
+        totaldes = sentFuncion.TraeImporte("TOTALDESCUENTO", "DETPC", "IP", TextBox1.Text, Principal.EmpCodigo & " AND CODCOMPROBANTE = " & TextBox5.Tag & " AND CODSUCURSAL = " & TextBox4.Tag & " ")
 
         Dim descontado As Decimal
 
-        descontado = TxtMoneda2.Text
+        descontado = totaldes
         descontado = descontado + porcientoIngresado
 
         TxtMoneda2.Text = descontado
