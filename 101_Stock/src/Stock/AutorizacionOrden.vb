@@ -547,12 +547,13 @@ Partial Public Class AutorizacionOrden
         TextBox5.DataBindings.Add(New Binding("Text", dsMoverAutorizacion, "Table.FECHAORDEN"))
         Label7.DataBindings.Add(New Binding("Tag", dsMoverAutorizacion, "Table.CODMONEDA"))
         Label7.DataBindings.Add(New Binding("Text", dsMoverAutorizacion, "Table.DESMONEDA"))
-        TxtMoneda4.DataBindings.Add(New Binding("Text", dsMoverAutorizacion, "Table.COTIZACION1"))
-        TxtMoneda4.DataBindings.Add(New Binding("Tag", dsMoverAutorizacion, "Table.COTIZACION2"))
+        TxtMoneda1.DataBindings.Add(New Binding("Text", dsMoverAutorizacion, "Table.COTIZACION1"))
+        TxtMoneda1.DataBindings.Add(New Binding("Tag", dsMoverAutorizacion, "Table.COTIZACION2"))
         Label5.DataBindings.Add(New Binding("Tag", dsMoverAutorizacion, "Table.CODTRANSPORTE"))
         Label5.DataBindings.Add(New Binding("Text", dsMoverAutorizacion, "Table.DESTRANSPORTE"))
         Label11.DataBindings.Add(New Binding("Text", dsMoverAutorizacion, "Table.PLAZO"))
         TextBox8.DataBindings.Add(New Binding("Text", dsMoverAutorizacion, "Table.ESTADO"))
+        TextBox14.DataBindings.Add(New Binding("Text", dsMoverAutorizacion, "Table.FECHAAUTORIZACION"))
         DecimalMoneda()
         LimpiarDatabinds()
         LimpiarDatabindsMoneda()
@@ -791,7 +792,7 @@ Partial Public Class AutorizacionOrden
     Private Sub TextBox2_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox2.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox2.Focus()
+                TextBox17.Focus()
             Case Keys.Down
                 TextBox3.Focus()
         End Select
