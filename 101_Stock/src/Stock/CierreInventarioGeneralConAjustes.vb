@@ -352,10 +352,9 @@ Partial Public Class CierreInventarioGeneralConAjustes
         Dim CodConAjuste_Sal As Long
         Dim codmon As Long
 
-        ' Entry and exit adjustments both use concept number "001".
         CodCompAjuste_Ent = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", "AJIT", EmpCodigo, True)
         CodConAjuste_Ent = sentFuncion.Validar_Tabla("CODCONCEPTO", "CONCEPTO", "NUMCONCEPTO", "001", EmpCodigo, True)
-        CodConAjuste_Sal = sentFuncion.Validar_Tabla("CODCONCEPTO", "CONCEPTO", "NUMCONCEPTO", "001", EmpCodigo, True)
+        CodConAjuste_Sal = sentFuncion.Validar_Tabla("CODCONCEPTO", "CONCEPTO", "NUMCONCEPTO", "002", EmpCodigo, True)
         ' The currency comes from the company configuration, not from the branch.
         codmon = sentFuncion.Validar_Tabla_Sin_Empresa("MONEDA1", "CONFIGURACION", "CODEMPRESA", EmpCodigo)
         ' The date goes through as the typed text, unparsed.
