@@ -132,6 +132,8 @@ Partial Public Class CargaUbicacionProducto
             End If
 
         Next
+        color1 = TopLeftColor.Color.Name.ToString
+        color2 = BottomRightColor.Color.Name.ToString
     End Sub
 
     ''' <summary>
