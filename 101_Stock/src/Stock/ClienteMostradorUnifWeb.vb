@@ -297,8 +297,7 @@ Partial Public Class ClienteMostradorUnifWeb
                 End If
             End If
 
-            ' If a lookup throws, the error is swallowed. Any code not yet fetched keeps the value
-            ' it held before, which is Nothing on the first save.
+            ' A lookup failure shows its message and stops the save.
             Try
 
                 Dim SNumVend, SNumCob, SNumTipoCliente As String
@@ -314,6 +313,8 @@ Partial Public Class ClienteMostradorUnifWeb
                 codTipoCliente = sentFuncion.Validar_Tabla("CODTIPOCLIENTE", "TIPOCLIENTE", "NUMTIPOCLIENTE", SNumTipoCliente, EmpCodigo)
 
             Catch sqlex As Exception
+                Mensaje(sqlex.Message)
+                Exit Sub
             End Try
             fecha = Now.ToShortDateString
 
