@@ -1097,7 +1097,7 @@ Partial Public Class ClienteMostrador2
     Private Sub CheckBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox1.Click
         If CheckBox1.Checked Then
             Dim res As Integer
-            res = sentFuncion.Validar_Tabla("CODCONFIG", "VENTASCONFIG", "CLIENTE", TextBox1.Tag, EmpCodigo)
+            res = sentFuncion.Validar_Tabla("CODCONFIG", "VENTASCONFIG", "CLIENTE", TextBox2.Tag, EmpCodigo)
 
             If res > 0 Then
                 Mensaje("No puede establecer este cliente como MAYORISTA")
@@ -1116,22 +1116,25 @@ Partial Public Class ClienteMostrador2
         If TextBox8.TextLength = 0 Then
             Mensaje("Debe cargar un Teléfono")
             TextBox8.Focus()
+            Exit Sub
         End If
         If Not IsNumeric(TextBox8.Text) Then
             Mensaje("Teléfono inválido")
             TextBox8.Text = " "
             TextBox8.Focus()
+            Exit Sub
         End If
         If TextBox8.Text.Trim = "123456" Then
             Mensaje("Teléfono inválido")
             TextBox8.Text = " "
             TextBox8.Focus()
+            Exit Sub
         End If
         If TextBox8.TextLength < 8 Or TextBox8.TextLength > 15 Then
             Mensaje("Teléfono inválido debe contener entre 8 a 15 digitos")
             TextBox8.Text = " "
             TextBox8.Focus()
-
+            Exit Sub
         End If
         Dim cadena As String = TextBox8.Text.Trim
         CCant = "0"
