@@ -1071,7 +1071,7 @@ Partial Public Class ClienteMostradorSET
 
                 e.Handled = True
             Case Keys.Down
-                TextBox1.Focus()
+                Me.cmdGrabar.Focus()
 
                 e.Handled = True
         End Select
@@ -1144,10 +1144,10 @@ Partial Public Class ClienteMostradorSET
             Return
         End If
 
-        ' This test looks only at the text after the first hyphen. With "123-45-6", partes(1) is
-        ' "45", so it passes and the split at the last hyphen below decides.
+        ' This test looks at the text after the last hyphen, where the check digit is read below.
+        ' With "123-45-6", the last part is "6", so it passes and the split at the last hyphen decides.
         Dim partes() As String = ruc.Split("-")
-        If partes.Length < 2 OrElse partes(1).Trim = "" Then
+        If partes.Length < 2 OrElse partes(partes.Length - 1).Trim = "" Then
             MsgBox("Falta el dígito verificador del RUC.", MsgBoxStyle.Exclamation)
             TextBox17.Focus()
             Return
