@@ -1088,7 +1088,7 @@ Partial Public Class ClienteMostrador2
                 e.Handled = True
 
             Case Keys.Down
-                TextBox1.Focus()
+                Me.cmdGrabar.Focus()
                 e.Handled = True
 
         End Select
