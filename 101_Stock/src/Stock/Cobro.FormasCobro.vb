@@ -48,7 +48,7 @@ Partial Public Class Cobro
         cotizacion1.TextoSQL(TxtMoneda36.TxtMonedaBase)
         cotizacion2.TextoSQL(TxtMoneda34.TxtMonedaBase)
         importeFormaCobro.TextoSQL(TxtMoneda32.TxtMonedaBase)
-        If Not modificarFormaCobro Then lineaCobro = dtFormaCobro.Rows.Count + 1
+        If Not modificarFormaCobro Then lineaCobro = SiguienteLin()
         aceptar = True
         Select Case TipoPago
             Case "CHE"
