@@ -417,7 +417,7 @@ Partial Public Class Cobro
     End Sub
 
     Private Sub EliminaCheque()
-        Dim linea As Integer = dtFormaCobro.Rows(lineaCobro).Item("Linea")
+        Dim linea As Integer = dtFormaCobro.Rows(lineaCobro).Item("LIN")
         Dim f As Integer
         For f = 0 To dtCheque.Rows.Count - 1
             If dtCheque.Rows(f).Item("Linea") = linea Then
