@@ -518,9 +518,9 @@ Partial Public Class CobroClienteAnular
             cot2compra.DataBindings.Clear()
             cot2venta.DataBindings.Clear()
             cot1compra.DataBindings.Add(New Binding("Tag", valor1, "Table.Cotizacion1Compra"))
-            cot1venta.DataBindings.Add(New Binding("Tag", valor1, "Table.Cotizacion1Compra"))
+            cot1venta.DataBindings.Add(New Binding("Tag", valor1, "Table.Cotizacion1Venta"))
             cot2compra.DataBindings.Add(New Binding("Tag", valor1, "Table.Cotizacion2Compra"))
-            cot2venta.DataBindings.Add(New Binding("Tag", valor1, "Table.Cotizacion2Compra"))
+            cot2venta.DataBindings.Add(New Binding("Tag", valor1, "Table.Cotizacion2Venta"))
             cot1compra.Checked = True
             TxtMoneda25.Text = cot1compra.Tag
             TxtMoneda25.TextoSQL(TxtMoneda25.Text)
