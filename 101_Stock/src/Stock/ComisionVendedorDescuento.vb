@@ -745,7 +745,7 @@ Partial Public Class ComisionVendedorDescuento
     Private Sub TextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
         Dim keyAscii As Short = CShort(Asc(e.KeyChar))
         If keyAscii = 13 Then
-            TextBox13.Focus()
+            TextBox5.Focus()
         End If
 
 
