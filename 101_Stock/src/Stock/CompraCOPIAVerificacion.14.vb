@@ -450,6 +450,7 @@ Partial Public Class CompraCOPIAVerificacion
     End Sub
 
     Sub AgregarGastoCompra()
+        Dim decCotizacion As Decimal
         If TextBox16.Text = "" Then
 
             Mensaje("Ingrese un tipo de Gasto", WinPopup1)
@@ -469,7 +470,7 @@ Partial Public Class CompraCOPIAVerificacion
                     Mensaje("Ingrese una Cotizacion", WinPopup1)
                     TxtMoneda18.Focus()
 
-                ElseIf Val(TxtMoneda18.Text) = 0 Then
+                ElseIf Not Decimal.TryParse(TxtMoneda18.Text, decCotizacion) OrElse decCotizacion = 0 Then
 
                     Mensaje("La cotizacion no puede ser 0", WinPopup1)
                     TxtMoneda18.Focus()
@@ -479,7 +480,7 @@ Partial Public Class CompraCOPIAVerificacion
                     Mensaje("Ingrese una Cotizacion", WinPopup1)
                     TxtMoneda19.Focus()
 
-                ElseIf Val(TxtMoneda19.Text) = 0 Then
+                ElseIf Not Decimal.TryParse(TxtMoneda19.Text, decCotizacion) OrElse decCotizacion = 0 Then
 
                     Mensaje("La cotizacion no puede ser 0", WinPopup1)
                     TxtMoneda19.Focus()
