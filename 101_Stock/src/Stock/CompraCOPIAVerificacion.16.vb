@@ -344,7 +344,7 @@ Partial Public Class CompraCOPIAVerificacion
                 Exit Sub
             End If
             CargarDsn()
-        Else
+        ElseIf TextBox21.Text.Trim.Length > 0 Then
             Mensaje(("La serie debe tener más de 15 digitos"))
             TextBox21.Focus()
             Exit Sub
