@@ -34,7 +34,6 @@ Partial Public Class CompraCOPIAVerificacion
                                 Exit Sub
                             End If
                             TextBox4.SelectionStart = 0 : TextBox4.SelectionLength = 6
-                            Clipboard.SetDataObject(TextBox4.SelectedText)
 
                             Dim num As String = TextBox4.SelectedText
                             Dim NumCantidadAplicado As Integer
