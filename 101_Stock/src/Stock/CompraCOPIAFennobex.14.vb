@@ -159,9 +159,10 @@ Namespace Stock
 
         Private Sub textfocus2_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles textfocus2.GotFocus
             If textfocus2.Text = "linea" Then
-                agregarNuevaCuota()
-                textfocus2.Text = "agregarcuotas()"
-                textfocus2.Focus()
+                If agregarNuevaCuota() Then
+                    textfocus2.Text = "agregarcuotas()"
+                    textfocus2.Focus()
+                End If
             End If
             ' This is an If, not an ElseIf. When the text was "linea", the block above has just
             ' changed it, so the inputs are also cleared in this same event.
@@ -294,19 +295,20 @@ Namespace Stock
             If TxtMoneda13.Text.Length = 0 Then
                 Mensaje("Debe cargar importe de Cuota", WinPopup1)
                 TxtMoneda16.Focus()
-                Exit Function
+                Return False
             End If
 
             If TextBox25.Text.Length = 0 Then
                 Mensaje("Ingrese Fecha de Vencimiento", WinPopup1)
                 TextBox25.Focus()
-                Exit Function
+                Return False
             End If
 
             MakeDataSetPaganza()
             MakeDataStylePaganza()
             DgCuotas.DataSource = myDataSet2.Tables("detPaganza")
             MakeTotalesPaganzas()
+            Return True
 
         End Function
 
