@@ -260,6 +260,7 @@ Partial Public Class CompraCOPIAFennobex
             Mensaje("La cantidad de ESN cargada no puede superar a la Cantidad de la Compra...", WinPopup1)
             TextBox21.Text = ""
             TextBox21.Focus()
+            detDsn.DefaultView.RowFilter = ""
             Exit Sub
         End If
         detDsn.DefaultView.RowFilter = ""
