@@ -52,6 +52,8 @@ Partial Public Class CompraCOPIAFennobex
         Dim cSis As New Funcion.Sistema()
         Dim objInforme As New SentInformes.Informes
         Dim groRetencionVenta As New Reportes.impRetencionCompraNF
+        Dim nomImpresora As String
+        Try
         Dim codcomprtRetVenta As Object = funcion.Maximo("CODCOMPROBANTE", "PAGORETENCION PR WHERE PR.ESTADO = 0 AND PR.CODRETEN = " & codReten & "  ")
         nomImpresora = funcion.Descripcion_Tabla("IMPRESORA", "DETPC", "CODSUCURSAL = " & TextBox8.Tag & " AND CODCOMPROBANTE = " & codcomprtRetVenta & " AND IP", IpMaquina, EmpCodigo)
         If nomImpresora = "" Then
@@ -96,6 +98,10 @@ Partial Public Class CompraCOPIAFennobex
             Principal.Mensaje("Imprimiendo...", WinPopup1)
             groRetencionVenta.PrintToPrinter(1, False, 0, 0)
         End If
+        Finally
+            groRetencionVenta.Close()
+            groRetencionVenta.Dispose()
+        End Try
     End Sub
     Private Sub TextBox26_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox26.Validated
         If cmdGrabar.Enabled = True Then
@@ -347,6 +353,9 @@ Partial Public Class CompraCOPIAFennobex
         Ver.MyCrystalReportViewer1.ReportSource = reporte
         Ver.WindowState = FormWindowState.Maximized
         Ver.ShowDialog()
+        reporte.Close()
+        reporte.Dispose()
+        Ver.Dispose()
     End Sub
     Private Sub TxtMoneda4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtMoneda4.TextChanged
 
