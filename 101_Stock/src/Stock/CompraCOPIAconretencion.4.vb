@@ -124,12 +124,12 @@ Partial Public Class CompraCOPIAconretencion
             TextBox24.Focus()
             Exit Sub
         End If
-        If CDec(TxtMoneda36.Text.Trim) = 0 Then
+        If TxtMoneda36.Text.Trim = "" OrElse CDec(TxtMoneda36.Text.Trim) = 0 Then
             Mensaje("Ingrese una cotizacion", WinPopup1)
             TxtMoneda36.Focus()
             Exit Sub
         End If
-        If CDec(TxtMoneda34.Text.Trim) = 0 Then
+        If TxtMoneda34.Text.Trim = "" OrElse CDec(TxtMoneda34.Text.Trim) = 0 Then
             Mensaje("Ingrese una cotizacion", WinPopup1)
             TxtMoneda34.Focus()
             Exit Sub
