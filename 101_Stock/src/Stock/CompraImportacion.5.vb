@@ -505,7 +505,7 @@ Partial Public Class CompraImportacion
 
         TextBox30.Tag = RowCheque("CodBanco")
         TextBox30.Text = funcion.Descripcion_Tabla("NUMBANCO", "BANCO", "CODBANCO", TextBox30.Tag, EmpCodigo)
-        Label55.Text = RowCheque("Banco")
+        Label67.Text = RowCheque("Banco")
         TextBox29.Text = RowCheque("Cuenta")
         ' The account number goes into the filter text with single quotes doubled, so a quote in
         ' it cannot end the literal. The filter matches on both account and bank.
