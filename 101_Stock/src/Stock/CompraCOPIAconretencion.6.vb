@@ -508,7 +508,7 @@ Partial Public Class CompraCOPIAconretencion
         Dim row As DataRow = dtCheque.Rows.Find(detFormaPago.Rows(lineaPago)("LIN"))
         TextBox30.Tag = row("CodBanco") 'CODBANCO
         TextBox30.Text = Principal.funcion.Descripcion_Tabla("NUMBANCO", "BANCO", "CODBANCO", TextBox30.Tag, Principal.EmpCodigo) 'NUMMBANCO
-        Label55.Text = row("Banco") 'DESBANCO
+        Label67.Text = row("Banco") 'DESBANCO
         TextBox29.Text = row("Cuenta") 'NUMCUENTA
         ' The account number is embedded as a SQL literal, so single quotes are doubled.
         Label50.Text = Principal.funcion.Descripcion_Tabla("DESCRIPCION", "CUENTABANCARIA", "NUMCUENTA = '" & Replace(TextBox29.Text.Trim, "'", "''") & "' AND CODBANCO", TextBox30.Tag, Principal.EmpCodigo)   ''DESMONEDA CUENTABANCARIA
