@@ -269,7 +269,7 @@ Partial Public Class CompraCOPIAconretencion
         ' This compares the untrimmed text exactly, unlike the card check, so " 12" and "12" count
         ' as different numbers.
         For NN As Integer = 0 To dtNotaCredito.Rows.Count - 1
-            If NumNotaCredito = dtNotaCredito.Rows(NN).Item("Numero") Then
+            If NumNotaCredito = dtNotaCredito.Rows(NN).Item("Numero") AndAlso Not (modificarNotaCredito AndAlso dtNotaCredito.Rows(NN).Item("Linea") = detFormaPago.Rows(lineaPago).Item("LIN")) Then
                 TabControl1.SelectedTab = TabPage5
                 Mensaje("Ya ha ingresado este Número", WinPopup1)
                 TextBox33.Focus()
