@@ -16,12 +16,12 @@ Partial Public Class CompraPorRubro
             End If
 
             Dim _totalExenta As Integer = Val(txtEfeExenta.Text.Replace(".", "")) + Val(txtCheExenta.Text.Replace(".", ""))
-            Dim _totalGravada As Integer = Val(txtEfeGravada5.Text.Replace(".", "")) + Val(txtEfeGravada10.Text.Replace(".", "")) + Val(txtCheGravada5.Text.Replace(".", "")) + Val(txtCheGravada10.Text.Replace(".", ""))
+            Dim _totalGravada As Long = Val(txtEfeGravada5.Text.Replace(".", "")) + Val(txtEfeGravada10.Text.Replace(".", "")) + Val(txtCheGravada5.Text.Replace(".", "")) + Val(txtCheGravada10.Text.Replace(".", ""))
             Dim _totalIva As Integer = Val(txtEfeIVA5.Text.Replace(".", "")) + Val(txtEfeIVA10.Text.Replace(".", "")) + Val(txtCheIVA5.Text.Replace(".", "")) + Val(txtCheIVA10.Text.Replace(".", ""))
             If tipoImpuesto = "2" Then 'cuando es incluido ya se suma totalIVA al total gravada, entonces tengo que restarlo.
                 _totalGravada = _totalGravada - _totalIva
             End If
-            Dim _totalCompra As Integer = _totalExenta + _totalGravada + _totalIva
+            Dim _totalCompra As Long = _totalExenta + _totalGravada + _totalIva
 
             Dim sql As String = ""
             sql = " update compras set CODPROVEEDOR = @b, NROTIMBRADO = '@c', CODCOMPROBANTE = @d, NUMCOMPRA = '@e', FECHACOMPRA =  '@f', CODTIPOGASTODET =  @g, CODCIUDAD = @i, TIPOIMPUESTO = @j, TOTALEXENTA = @k, TOTALGRAVADA = @l, TOTALIVA = @m, TOTALCOMPRA = @n, FECGRA = getdate() WHERE CODCOMPRA = " & _codcompra
@@ -48,7 +48,7 @@ Partial Public Class CompraPorRubro
                 '******************************************************************************************
                 Dim CantidadEfectivo As Integer = Val(funcion.ConsultarDatoRapido("select COUNT(CODPAGO) from comprasformapago where CODTIPOPAGO = 1 AND codcompra = " & _codcompra))
                 Dim CantidadCheque As Integer = Val(funcion.ConsultarDatoRapido("select COUNT(CODPAGO) from comprasformapago where CODTIPOPAGO = 2 AND codcompra = " & _codcompra))
-                Dim cantidad As Integer
+                Dim cantidad As Long
                 Dim chequeEmitido As Boolean = False
                 Dim codpago As Integer = Convert.ToInt32(funcion.ConsultarDatoRapido("SELECT ISNULL(MAX(CODPAGO), 0) + 1 FROM COMPRASFORMAPAGO"))
 
@@ -58,7 +58,7 @@ Partial Public Class CompraPorRubro
 
 
                 cantidad = Val(txtEfeExenta.Text.Replace(".", "")) + Val(txtEfeGravada5.Text.Replace(".", "")) + Val(txtEfeGravada10.Text.Replace(".", ""))
-                Dim importeCheque As Integer = Val(txtCheExenta.Text.Replace(".", "")) + Val(txtCheGravada5.Text.Replace(".", "")) + Val(txtCheGravada10.Text.Replace(".", ""))
+                Dim importeCheque As Long = Val(txtCheExenta.Text.Replace(".", "")) + Val(txtCheGravada5.Text.Replace(".", "")) + Val(txtCheGravada10.Text.Replace(".", ""))
                 If tipoImpuesto <> "2" Then 'cuando no es incluido el IVA no esta sumado en los importes gravados
                     cantidad = cantidad + Val(txtEfeIVA5.Text.Replace(".", "")) + Val(txtEfeIVA10.Text.Replace(".", ""))
                     importeCheque = importeCheque + Val(txtCheIVA5.Text.Replace(".", "")) + Val(txtCheIVA10.Text.Replace(".", ""))
