@@ -332,6 +332,7 @@ Partial Public Class Compras
                 ' The printer is taken from the configuration for this voucher type
                 ' (TextBox3.Tag), machine, company and branch. If several rows come back, the last
                 ' one wins, and read errors are swallowed.
+                nomImpresora = ""
                 dr = sentdetpc.Ultimo(CLng(TextBox3.Tag), IpMaquinaImp, EmpCodigo, SucCodigo)
                 Try
                     Do While dr.Read
@@ -345,8 +346,8 @@ Partial Public Class Compras
             Catch
             End Try
 
-            ' nomImpresora is not cleared first, so when no row is read it keeps the value it
-            ' already had. A Nothing string compares equal to "" in VB, so a name that was never
+            ' nomImpresora is cleared before the query, so when no row is read it stays
+            ' empty. A Nothing string compares equal to "" in VB, so a name that was never
             ' set also stops here.
             If (nomImpresora = "") Then
                 Mensaje("No ha seleccionado una impresora")
@@ -373,6 +374,8 @@ Partial Public Class Compras
         ImpReporte.PrintOptions.PrinterName = printerName
         ' One copy, not collated. Start and end page 0 tell Crystal to print every page.
         ImpReporte.PrintToPrinter(1, False, 0, 0)
+        ImpReporte.Close()
+        ImpReporte.Dispose()
     End Sub
 
     Public Function Impfactura() As DataSet
@@ -655,7 +658,7 @@ Partial Public Class Compras
         Dim mm As PageMargins
         Dim etiq = New etiqueta
         mm = etiq.PrintOptions.PageMargins
-        mm.bottomMargin = 3506
+        mm.bottomMargin = 350
         mm.leftMargin = 350
         mm.rightMargin = 350
         mm.topMargin = 350
@@ -677,6 +680,8 @@ Partial Public Class Compras
             etiq.PrintToPrinter(1, False, PrintDialog1.PrinterSettings.FromPage, PrintDialog1.PrinterSettings.ToPage)
 
         End If
+        etiq.Close()
+        etiq.Dispose()
     End Sub
     Public Function ImpEtiquetas() As DataSet
         Dim sentFuncion As New Funcion.Sistema
