@@ -273,6 +273,7 @@ Partial Public Class ComprasImportacion
                             Call Mensaje("El importe total del Crédito debe coincidir con el importe total del Comprobante")
                             CargarFormaPago = 3
                             RadioButton2.Focus()
+                            frm.Dispose()
                             Exit Sub
                         End If
                     End If
