@@ -103,7 +103,7 @@ Partial Public Class Compras
         fila("IMPORTE") = TxtMoneda32.ValorDecimal
         If Not modificarFormaPago Then detFormaPago.Rows.Add(fila)
         importeIngresado += Math.Round(TxtMoneda32.ValorDecimal * TxtMoneda36.ValorDecimal / Math.Max(TxtMoneda1.ValorDecimal, 1), canDecimalesRedondeo)
-        TxtMoneda37.TextoSQL(importeIngresado)
+        TxtMoneda33.TextoSQL(importeIngresado)
         CalcularVuelto()
         modificarFormaPago = False
         limpiarFormaDePago()
