@@ -597,10 +597,10 @@ Partial Public Class ComprasRecepcion
                     End If
                 End If
                 If Ivacion.Attributes.GetNamedItem("key").Value = "ComprasRecepcionColor1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(Ivacion.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(Ivacion.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If Ivacion.Attributes.GetNamedItem("key").Value = "ComprasRecepcionColor2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(Ivacion.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(Ivacion.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
