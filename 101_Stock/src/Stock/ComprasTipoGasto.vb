@@ -103,10 +103,10 @@ Partial Public Class ComprasTipoGasto
                 If xmlnod.Attributes.GetNamedItem("key").Value = Me.Name.ToString Then
                 End If
                 If xmlnod.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    Me.TopLeftColor.Color = System.Drawing.Color.FromName(xmlnod.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(xmlnod.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If xmlnod.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    Me.BottomRightColor.Color = System.Drawing.Color.FromName(xmlnod.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(xmlnod.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
