@@ -462,6 +462,8 @@ Namespace stock
                     Mensaje("La suma de los importes no coinciden con el total de la factura")
                     CargarFormaPagovar = 2
                     NumericUpDown1.Focus()
+                Else
+                    CargarFormaPagovar = 3
                 End If
                 If CargarFormaPagovar = 3 Then
                     Panel1.Visible = False
