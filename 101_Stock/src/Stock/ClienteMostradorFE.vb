@@ -1143,7 +1143,7 @@ Partial Public Class ClienteMostradorFE
     Private Sub TextBox25_KeyDown1(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox25.KeyDown
         Select Case e.KeyCode
             Case 40
-                TextBox1.Focus()
+                cmdGrabar.Focus()
                 e.Handled = True
             Case 38
                 TextBox7.Focus()
@@ -1154,13 +1154,13 @@ Partial Public Class ClienteMostradorFE
 
     ''' <summary>
     ''' Click fires after Checked has already toggled, so True here means the box was just ticked. A
-    ''' client found in VENTASCONFIG's CLIENTE column, matched on TextBox1.Tag, cannot be wholesale,
+    ''' client found in VENTASCONFIG's CLIENTE column, matched on TextBox2.Tag, cannot be wholesale,
     ''' and the tick is undone.
     ''' </summary>
     Private Sub CheckBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.Click
         If CheckBox1.Checked = True Then
             Dim retorno1 As Integer
-            retorno1 = sentFuncion.Validar_Tabla("CODCONFIG", "VENTASCONFIG", "CLIENTE", TextBox1.Tag, EmpCodigo)
+            retorno1 = sentFuncion.Validar_Tabla("CODCONFIG", "VENTASCONFIG", "CLIENTE", TextBox2.Tag, EmpCodigo)
             If retorno1 > 0 Then
                 Mensaje("No puede establecer este cliente como MAYORISTA")
                 CheckBox1.Checked = False
