@@ -528,6 +528,7 @@ Partial Public Class CompraCOPIA
     End Sub
 
     Public Sub AgregarGastoCompra()
+        Dim decCotizacion As Decimal
 
         If TextBox16.Text = "" Then
             Mensaje("Ingrese un tipo de Gasto", WinPopup1)
@@ -544,7 +545,7 @@ Partial Public Class CompraCOPIA
             Mensaje("Ingrese una Cotizacion", WinPopup1)
             TxtMoneda18.Focus()
             Exit Sub
-        ElseIf Val(TxtMoneda18.Text) = 0 Then
+        ElseIf Not Decimal.TryParse(TxtMoneda18.Text, decCotizacion) OrElse decCotizacion = 0 Then
             Mensaje("La cotizacion no puede ser 0", WinPopup1)
             TxtMoneda18.Focus()
             Exit Sub
@@ -553,7 +554,7 @@ Partial Public Class CompraCOPIA
             Mensaje("Ingrese una Cotizacion", WinPopup1)
             TxtMoneda19.Focus()
             Exit Sub
-        ElseIf Val(TxtMoneda19.Text) = 0 Then
+        ElseIf Not Decimal.TryParse(TxtMoneda19.Text, decCotizacion) OrElse decCotizacion = 0 Then
             Mensaje("La cotizacion no puede ser 0", WinPopup1)
             TxtMoneda19.Focus()
             Exit Sub
