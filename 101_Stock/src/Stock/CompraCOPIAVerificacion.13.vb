@@ -604,6 +604,8 @@ Partial Public Class CompraCOPIAVerificacion
 
         ' Prints one uncollated copy. A start and end page of 0 print every page.
         reporte.PrintToPrinter(1, False, 0, 0)
+        reporte.Close()
+        reporte.Dispose()
 
     End Sub
 
