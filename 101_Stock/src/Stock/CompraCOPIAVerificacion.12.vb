@@ -551,6 +551,7 @@ Partial Public Class CompraCOPIAVerificacion
     End Sub
 
     Private Sub MonedaCotizacion()
+        Dim huboError As Boolean = False
         Try
             Dim datos As New DataSet
             datos = funcion.Moneda_Cotizacion(EmpCodigo, TextBox6.Tag, Fecha1.FechaCadena)
@@ -571,9 +572,13 @@ Partial Public Class CompraCOPIAVerificacion
             TxtMoneda2.Text = rbCotizacion2Venta.Tag
 
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
-        Catch
+        Catch ex As Exception
+            huboError = True
+            TxtMoneda1.Text = ""
+            TxtMoneda2.Text = ""
+            Mensaje("Error al obtener la cotización: " & ex.Message, Me.WinPopup1)
         Finally
-            If TxtMoneda1.Text.Length = 0 Or TxtMoneda2.Text.Length = 0 Then
+            If Not huboError And (TxtMoneda1.Text.Length = 0 Or TxtMoneda2.Text.Length = 0) Then
                 Mensaje("No existe una cotización cargada para la fecha " & Fecha1.FechaCadena & " , por favor ingrese una", Me.WinPopup1)
             End If
         End Try
