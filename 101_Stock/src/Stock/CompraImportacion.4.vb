@@ -217,9 +217,9 @@ Partial Public Class CompraImportacion
     Private Sub TextBox5_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox5.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox32.Focus()
+                TxtMoneda32.Focus()
             Case Keys.Down
-                TxtMoneda24.Focus()
+                TextBox24.Focus()
         End Select
     End Sub
     Private Sub TextBox24_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox24.KeyDown
