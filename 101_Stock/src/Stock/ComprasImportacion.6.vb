@@ -442,9 +442,12 @@ Partial Public Class ComprasImportacion
         ' These are two separate Ifs, not ElseIf. After "linea" adds an instalment, the text
         ' change lets the second block clear the inputs in the same call.
         If textfocus2.Text = "linea" Then
-            agregarNuevaCuota()
-            textfocus2.Text = "agregarcuotas()"
-            textfocus2.Focus()
+            If agregarNuevaCuota() Then
+                textfocus2.Text = "agregarcuotas()"
+                textfocus2.Focus()
+            Else
+                textfocus2.Text = ""
+            End If
         End If
         If textfocus2.Text = "agregarcuotas()" Then
             agregarcuotas()
@@ -584,6 +587,7 @@ Partial Public Class ComprasImportacion
         MakeDataStylePaganza()
         DgCuotas.DataSource = myDataSet2.Tables("detPaganza")
         MakeTotalesPaganzas()
+        Return True
     End Function
 
 #End Region
