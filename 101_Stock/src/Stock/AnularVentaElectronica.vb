@@ -395,7 +395,7 @@ FROM VISTA_CABECERA_VENTA_DE WHERE CODVENTA = " & codVenta)
             sucursal = Principal.funcion.Validar_Tabla("CODSUCURSAL", "VENTAS", "CODVENTA", TextBox4.Tag, Principal.EmpCodigo, "")
             If MsgBox("¿Estás seguro de anular este comprobante?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Anular") = vbYes Then
                 Dim codcomp As Integer = sentFuncion.Descripcion_Tabla("CODCOMPROBANTE", "VENTAS", "CODVENTA =" & TextBox4.Tag & " -----", 1, 1)
-                Dim tipoElectronico As Integer = sentFuncion.Descripcion_Tabla("ISNULL(ELECTRONICO,0)", "TIPOCOMPROBANTE", "CODCOMPROBANTE", codcomp, 1)
+                Dim tipoElectronico As Integer = sentFuncion.Descripcion_Tabla("ISNULL(ELECTRONICO,0)", "TIPOCOMPROBANTE", "CODCOMPROBANTE", codcomp, Principal.EmpCodigo)
                 If tipoElectronico Then
                     Dim respuestaSet As String = sentFuncion.Descripcion_Tabla("ISNULL(ESTADOSET,'Pendiente')", "VENTASDE", "CODVENTA =" & TextBox4.Tag & " -----", 1, 1)
                     If respuestaSet <> Nothing Then
