@@ -33,7 +33,7 @@ Partial Public Class AutoFactura
                     ' number.
                     Dim nroFactura As String = Mid(sentFuncion.Descripcion_Tabla("NUMCOMPRA", "COMPRAS", "CODCOMPRA", num, EmpCodigo), 1, 3)
                     Dim codigoTipoComprobante As Integer = sentFuncion.Descripcion_Tabla("CODCOMPROBANTE", "COMPRAS", "CODCOMPRA =" & num & " -----", 1, 1)
-                    Dim textoComprobante As Integer = sentFuncion.Descripcion_Tabla("ELECTRONICO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", codigoTipoComprobante, 1)
+                    Dim textoComprobante As Integer = sentFuncion.Descripcion_Tabla("ELECTRONICO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", codigoTipoComprobante, EmpCodigo)
 
                     ' Any nonzero ELECTRONICO flag marks an electronic voucher, which needs a
                     ' cancellation reason and the tax-service step first.
