@@ -353,7 +353,7 @@ Partial Public Class AnularDevolucionVenta
         frm.Dispose()
 
         Dim codTipoComprobante As Integer = funcion.Descripcion_Tabla("CODCOMPROBANTE", "DEVOLUCION", "CODDEVOLUCION =" & TextBox4.Tag & " -----", 1, 1)
-        Dim esElectronico As Integer = funcion.Descripcion_Tabla("ELECTRONICO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", codTipoComprobante, 1)
+        Dim esElectronico As Integer = funcion.Descripcion_Tabla("ELECTRONICO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", codTipoComprobante, EmpCodigo)
 
         If funcion.Validar_Tabla("ISNULL(ESTADO,0)", "DEVOLUCION", "CODDEVOLUCION", Val(TextBox4.Tag), EmpCodigo) = 1 Then
             Mensaje("Esta NC ya está anulada")
