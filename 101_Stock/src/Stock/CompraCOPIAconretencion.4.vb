@@ -347,8 +347,7 @@ Partial Public Class CompraCOPIAconretencion
             ' index Lin - 1.
             Dim Lin As Integer = detFormaPago.Rows.Count + 1
             Dim Row As DataRow = detFormaPago.NewRow()
-            Dim MaxLin As Object = detFormaPago.Compute("MAX(LIN)", "")
-            Row("Lin") = If(IsDBNull(MaxLin), 0, CLng(MaxLin)) + 1
+            Row("Lin") = Val(detFormaPago.Compute("MAX(LIN)", "").ToString) + 1
             detFormaPago.Rows.Add(Row)
             detFormaPago.Rows(Lin - 1).Item("CODTIPOPAGO") = CodTipoPago
             detFormaPago.Rows(Lin - 1).Item("NUMTIPOPAGO") = TipoPago

@@ -336,12 +336,7 @@ Partial Public Class CompraImportacion
         Else
             Dim linea As Integer
             Dim fila As DataRow
-            Dim maxLin As Object = detFormaPago.Compute("MAX(LIN)", "")
-            If IsDBNull(maxLin) Then
-                linea = 1
-            Else
-                linea = CInt(maxLin) + 1
-            End If
+            linea = Val(detFormaPago.Compute("MAX(LIN)", "").ToString) + 1
             fila = detFormaPago.NewRow
             fila("Lin") = linea
             detFormaPago.Rows.Add(fila)
