@@ -92,7 +92,7 @@ Partial Public Class ComprasRecepcion
                     calcularPrecio = True
                 End If
             Finally
-
+                If Not dr.IsClosed Then dr.Close()
             End Try
         
         End If
@@ -145,7 +145,7 @@ Partial Public Class ComprasRecepcion
         Dim cantidad, costo As Decimal
         cantidad = CType(TxtMoneda3.Text, Decimal)
         costo = CType(TxtMoneda4.Text, Decimal)
-        If CType(TxtMoneda17.Text, Double) = 0 Then
+        If TxtMoneda17.Text.Length = 0 OrElse CType(TxtMoneda17.Text, Double) = 0 Then
             TxtMoneda5.TextoSQL(cantidad * costo)
             TxtMoneda6.Text = 0
         Else
