@@ -40,6 +40,8 @@ Partial Public Class ComprasRecepcion
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
 
         Catch ex As System.Exception
+            TxtMoneda1.TextoSQL("")
+            TxtMoneda2.TextoSQL("")
         Finally
             ' This runs in Finally, so it also warns when loading failed and the exception was
             ' swallowed. Either rate box left empty counts as no rate for the date.
