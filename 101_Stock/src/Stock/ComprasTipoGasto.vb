@@ -837,8 +837,8 @@ Partial Public Class ComprasTipoGasto
             If dtDetalle.Rows(i)("CODPLANCUENTA") = TxtConta1.Tag And _
                 dtDetalle.Rows(i)("CODTIPOGASTO") = TextBox1.Tag And _
                 dtDetalle.Rows(i)("CODSUCURSAL") = Val(TextBox17.Tag) And _
-                dgDetalle.IsSelected(dgDetalle.CurrentRowIndex) And _
-                (dtDetalle.Rows(i)("CODCENTRO") = TextBox2.Tag) = False Then
+                dtDetalle.Rows(i)("CODCENTRO") = TextBox2.Tag And _
+                Not (dgDetalle.IsSelected(dgDetalle.CurrentRowIndex) And i = dgDetalle.CurrentRowIndex) Then
 
                 Principal.Mensaje("La Sucursal, el Tipo de Gasto y la Cuenta  ya pertenece al detalle", WinPopup1)
                 TextBox1.Text = ""
