@@ -41,10 +41,12 @@ Partial Public Class ConceptoVehiculos
                     End If
                 End If
                 If m_NodeList.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    TopLeftColor.Color = Color.FromName(m_NodeList.Attributes.GetNamedItem("value").Value.ToString)
+                    Color1 = m_NodeList.Attributes.GetNamedItem("value").Value.ToString
+                    TopLeftColor.Color = Color.FromName(Color1)
                 End If
                 If m_NodeList.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    BottomRightColor.Color = Color.FromName(m_NodeList.Attributes.GetNamedItem("value").Value.ToString)
+                    Color2 = m_NodeList.Attributes.GetNamedItem("value").Value.ToString
+                    BottomRightColor.Color = Color.FromName(Color2)
                 End If
             End If
         Next
