@@ -252,6 +252,7 @@ Partial Public Class ConciliacionDebitos
         Label9.Text = ""
         Label20.Text = ""
         dtDetalle.Rows.Clear()
+        If detConci IsNot Nothing Then detConci.Rows.Clear()
         TxtMoneda2.Visible = False
         CheckBox5.Visible = False
         dgDetalle.DataSource = Nothing
@@ -625,6 +626,7 @@ Partial Public Class ConciliacionDebitos
 
             dtDetalle = SentPagoTarjetas.DsConciliar(condicion, EmpCodigo, Marcado)
             detConci.Rows.Clear()
+            ContadorRegistros = 0
 
             For i As Integer = 0 To dtDetalle.Rows.Count - 1
 
@@ -639,12 +641,9 @@ Partial Public Class ConciliacionDebitos
                 Else
                     CheckBox5.Checked = True
                 End If
-                ' When loading as unmarked the counter goes down once per row and never below
-                ' zero. When loading as marked it goes up once per row.
-                If Marcado = 0 And ContadorRegistros > 0 Then
-                    ContadorRegistros = ContadorRegistros - 1
-                End If
-                If Marcado = 1 Then
+                ' The counter is rebuilt on each load and goes up once per row loaded as
+                ' conciliated.
+                If conciliar = True Then
                     ContadorRegistros = ContadorRegistros + 1
                 End If
 
@@ -752,8 +751,11 @@ Partial Public Class ConciliacionDebitos
         TxtMoneda7.Text = Tot2
         TxtMoneda8.Text = ContadorRegistros
         ' The difference is the processor's total minus the marked gross total. It is computed
-        ' from the Text of both boxes, so both must hold numeric text; TxtMoneda9_KeyPress puts 0
-        ' into an empty box for this reason.
+        ' from the Text of both boxes, so both must hold numeric text; an empty processor box is
+        ' set to 0 here, as TxtMoneda9_KeyPress also does.
+        If Len(TxtMoneda9.Text) = 0 Then
+            TxtMoneda9.Text = 0
+        End If
         TxtMoneda10.Text = (TxtMoneda9.Text) - (TxtMoneda1.Text)
 
         TxtMoneda1.TextoSQL(TxtMoneda1.Text)
@@ -774,20 +776,25 @@ Partial Public Class ConciliacionDebitos
     ''' </summary>
     Private Sub MakeTotales1()
         Dim Tot1 As Decimal = Nothing
-        Tot1 = CDec(TxtMoneda1.Text) - (CDec(TxtMoneda3.Text) + CDec(TxtMoneda5.Text) + CDec(TxtMoneda4.Text) + CDec(TxtMoneda6.Text))
+        Tot1 = ImporteTexto(TxtMoneda1.Text) - (ImporteTexto(TxtMoneda3.Text) + ImporteTexto(TxtMoneda5.Text) + ImporteTexto(TxtMoneda4.Text) + ImporteTexto(TxtMoneda6.Text))
         TxtMoneda7.Text = Tot1
         TxtMoneda7.TextoSQL(TxtMoneda7.Text)
     End Sub
 
+    Private Function ImporteTexto(ByVal valor As String) As Decimal
+        If Len(RTrim(valor)) = 0 Then Return 0
+        Return CDec(valor)
+    End Function
+
     ''' <summary>
     ''' Toggles the marked state of the clicked row and keeps ContadorRegistros in step, plus one or
-    ''' minus one. A click outside any row gives a hit-test row of -1; the Rows lookup then throws
-    ''' and the Catch reports it.
+    ''' minus one. A click outside any row gives a hit-test row of -1 and is ignored.
     ''' </summary>
     Private Sub dgDetalle_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dgDetalle.MouseUp
         Try
             Dim ctrl As DataGrid = DirectCast(sender, DataGrid)
             Dim inf As DataGrid.HitTestInfo = ctrl.HitTest(e.X, e.Y)
+            If inf.Row() < 0 Then Exit Sub
             If detConci.Rows(inf.Row()).Item("CONCILIAR") = False Then
                 detConci.Rows(inf.Row()).Item("CONCILIAR") = True
                 ContadorRegistros = ContadorRegistros + 1
@@ -870,12 +877,12 @@ Partial Public Class ConciliacionDebitos
 
 
     Private Sub TextBox5_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox5.Validated
-        buscar_cheque()
+        If RTrim(TextBox5.Text) <> "" Then buscar_cheque()
     End Sub
     ''' <summary>
     ''' Looks for the first coupon whose trimmed NUMBOLETA equals TextBox5's text exactly. fila
-    ''' keeps the 1-based position after Exit For. Only the CONCILIAR flag is set here; the totals
-    ''' and ContadorRegistros stay as they were until MakeTotales runs again.
+    ''' keeps the 1-based position after Exit For. The CONCILIAR flag is set here, and the totals
+    ''' and ContadorRegistros are brought up to date.
     ''' </summary>
     Private Sub buscar_cheque()
         Dim col As New DataGridCell
@@ -899,7 +906,11 @@ Partial Public Class ConciliacionDebitos
             Dim loFilaCols As New DataGridCell(posicion - 1, 1)
             dgDetalle.Select(posicion - 1)
             dgDetalle.CurrentCell = loFilaCols
+            If detConci.Rows(posicion - 1)("CONCILIAR") = False Then
+                ContadorRegistros = ContadorRegistros + 1
+            End If
             detConci.Rows(posicion - 1)("CONCILIAR") = True
+            MakeTotales()
         End If
         TextBox5.Text = ""
     End Sub
