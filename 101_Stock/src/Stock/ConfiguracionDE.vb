@@ -403,10 +403,11 @@ Partial Public Class ConfiguracionDE
 
         CargarDatos = True
 
-        ' After an update, only the caption is restored; the fields already show what was saved.
-        ' After an insert, the screen is cleared and reloaded.
+        ' After an update, the caption is restored and Nuevo stays off while a record exists; the
+        ' fields already show what was saved. After an insert, the screen is cleared and reloaded.
         If cmdGrabar.Text = "&Grabar Mod." Then
             cmdGrabar.Text = "&Grabar"
+            If dtCodigo.Rows.Count > 0 Then cmdNuevo.Enabled = False
         Else
             Limpiar()
             VerificarDatos()
@@ -421,8 +422,9 @@ Partial Public Class ConfiguracionDE
     End Sub
 
     ''' <summary>
-    ''' Cancelling an edit only restores the caption, so the edited text stays on screen. Cancelling
-    ''' a new entry clears the fields and reloads the stored record.
+    ''' Cancelling an edit restores the caption and keeps Nuevo off while a record exists, so the
+    ''' edited text stays on screen. Cancelling a new entry clears the fields and reloads the
+    ''' stored record.
     ''' </summary>
     Sub Cancelar()
 
@@ -434,6 +436,7 @@ Partial Public Class ConfiguracionDE
 
         If cmdGrabar.Text = "&Grabar Mod." Then
             cmdGrabar.Text = "&Grabar"
+            If dtCodigo.Rows.Count > 0 Then cmdNuevo.Enabled = False
         Else
             Limpiar()
             VerificarDatos()
