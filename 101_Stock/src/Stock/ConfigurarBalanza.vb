@@ -136,6 +136,11 @@ Partial Public Class ConfigurarBalanza
         End Select
     End Sub
     Private Sub Procesar()
+        ' The controls belong to the UI thread, so the work runs there.
+        If Me.InvokeRequired Then
+            Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf Procesar))
+            Exit Sub
+        End If
 
         ' Destination is checked before origin, so its message and focus come first.
         If Me.FlatTextBox1.Text = "" Then
