@@ -84,6 +84,7 @@ Partial Public Class ConfigurarBascula
         Me.ToolTip1.SetToolTip(Me.cmdProcesar, "Procesar los datos")
         Me.ToolTip1.SetToolTip(Me.cmdSalir, "Cancelar la operación actual")
         ' ESC (27) closes the window through Salir.
+        Me.KeyPreview = True
         AddHandler Me.KeyPress, AddressOf Salir
     End Sub
 
@@ -104,6 +105,10 @@ Partial Public Class ConfigurarBascula
     End Sub
 
     Private Sub Procesar()
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(AddressOf Procesar))
+            Exit Sub
+        End If
         If Me.FlatTextBox1.Text = "" Then
             Mensaje("Seleccione carpeta de Origen", Nothing)
             Me.FlatTextBox1.Focus()
@@ -167,8 +172,8 @@ Partial Public Class ConfigurarBascula
     End Sub
 
     Private Sub cmdProcesar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdProcesar.Click
-        ' Procesar runs on a new thread, so this click returns at once and the handler never waits
-        ' for the save.
+        ' Procesar is started on a new thread and marshals itself back to the UI thread, so this
+        ' click returns at once and the handler never waits for the save.
         Dim thGrabar As New System.Threading.Thread(AddressOf Procesar)
         thGrabar.Start()
     End Sub
