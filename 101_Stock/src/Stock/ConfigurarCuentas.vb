@@ -173,7 +173,7 @@ Partial Public Class ConfigurarCuentas
     End Sub
 
     Public Sub Limpiar()
-        CheckedListBox1.ClearSelected()
+        CheckedListBox1.Items.Clear()
 
         Label18.Text = ""
         Label30.Text = ""
