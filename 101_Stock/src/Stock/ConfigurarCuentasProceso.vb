@@ -99,12 +99,12 @@ Partial Public Class ConfigurarCuentasProceso
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If Nodo.Attributes.GetNamedItem("key").Value = "MadreColor1" Then
+                If Nodo.Attributes.GetNamedItem("key").Value = Name.ToString & "Color1" Then
                     ' For a name that is not a known colour, Color.FromName gives a colour whose
                     ' ARGB components are all zero.
                     Me.TopLeftColor.Color = System.Drawing.Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If Nodo.Attributes.GetNamedItem("key").Value = "MadreColor2" Then
+                If Nodo.Attributes.GetNamedItem("key").Value = Name.ToString & "Color2" Then
                     Me.BottomRightColor.Color = System.Drawing.Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
