@@ -94,10 +94,10 @@ Partial Public Class ConfigurarCuentasProceso2
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If xe.Attributes.GetNamedItem("key").Value = "MadreColor1" Then
+                If xe.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
                     TopLeftColor.Color = Color.FromName(xe.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If xe.Attributes.GetNamedItem("key").Value = "MadreColor2" Then
+                If xe.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
                     BottomRightColor.Color = Color.FromName(xe.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
@@ -272,6 +272,8 @@ Partial Public Class ConfigurarCuentasProceso2
         End If
         Me.dtDescripcion.Rows.Clear()
         Me.dtDetalle.Rows.Clear()
+        Linea = 0
+        EstadoDetalle = 0
         Me.CargarDatos = True
         Call Limpiar()
         Me.VerificarDatos()
