@@ -268,6 +268,8 @@ Partial Public Class ConfigurarCuentasProcesoProd
         End If
         dtDescripcion.Rows.Clear()
         dtDetalle.Rows.Clear()
+        Linea = 0
+        EstadoDetalle = 0
         ' Without resetting CargarDatos, VerificarDatos would not reload the saved set.
         CargarDatos = True
         Limpiar()
