@@ -196,10 +196,8 @@ Partial Public Class ConfigurarDestinoBascula
     End Sub
 
     Private Sub cmdProcesar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdProcesar.Click
-        ' Procesar runs on a new thread for each click, so this handler returns before the save
-        ' finishes.
-        Dim thrd1 As New Thread(AddressOf Procesar)
-        thrd1.Start()
+        ' Procesar runs on the UI thread, so this handler returns after the save finishes.
+        Procesar()
     End Sub
 
     Private Sub ConfigurarBalanza_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
