@@ -130,11 +130,11 @@ Partial Public Class ConfigurarProcesoTarjetas
                     End If
                 End If
                 'Color1 <> ColorPicker.Color
-                If NodoHijo.Attributes.GetNamedItem("key").Value = "MadreColor1" Then
+                If NodoHijo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
                     TopLeftColor.Color = Color.FromName(NodoHijo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 'BottomRightColor
-                If NodoHijo.Attributes.GetNamedItem("key").Value = "MadreColor2" Then
+                If NodoHijo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
                     BottomRightColor.Color = Color.FromName(NodoHijo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
@@ -497,9 +497,9 @@ Partial Public Class ConfigurarProcesoTarjetas
     ''' </summary>
     Private Sub txtFocus_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFocus.GotFocus
         If txtFocus.Text = "linea" Then
-            ' Changing the text here makes the next If match in the same call, so
-            ' agregarNuevoDetalle clears the entry fields right after agregarDetalle returns.
-            txtFocus.Text = "agregarNuevoDetalle()"
+            ' agregarDetalle clears the entry fields itself only when the line is added, so the
+            ' fields are kept when validation rejects the line.
+            txtFocus.Text = "nolimpiar"
             Me.agregarDetalle()
             Me.TxtMoneda1.Focus()
         End If
@@ -1003,6 +1003,8 @@ Partial Public Class ConfigurarProcesoTarjetas
                 EstadoDetalle = 0
             Else
                 'Si no contesto SI quito la selección de la grilla
+                Linea = 0
+                EstadoDetalle = 0
                 Me.dgDetalle.UnSelect(dgDetalle.CurrentRowIndex)
                 'Si no contesto SI lo mando al campo Nombre
                 Me.TextBox1.Focus()
