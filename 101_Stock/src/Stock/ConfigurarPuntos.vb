@@ -243,7 +243,7 @@ Partial Public Class ConfigurarPuntos
             Dim f As New frmMensaje
             f.lblMensaje.Text = "¿Está seguro de eliminar el/los registro/s ... Recuerde que son necesarios?"
             f.ShowDialog()
-            If f.DialogResult = DialogResult.Cancel Then
+            If f.DialogResult = DialogResult.Yes Then
                 If sentenciasPuntos.Eliminar(CLng(Val(Fecha1.Tag)), Fecha1.FechaCadena, Fecha2.FechaCadena, TxtMoneda1.TxtMonedaBase, UsuCodigo, EmpCodigo) Then
                     Mensaje("Registros Eliminados")
                     CargarSalarios()
@@ -251,6 +251,7 @@ Partial Public Class ConfigurarPuntos
                     Mensaje("Registro no fue Eliminado")
                 End If
             End If
+            f.Dispose()
             AgregarNuevosSalarios()
         End If
     End Sub
@@ -638,7 +639,7 @@ Partial Public Class ConfigurarPuntos
             Mensaje("Debe ingresar los puntos")
             Exit Sub
         ElseIf Val(Fecha1.Tag) = 0 Then
-            If sentenciasPuntos.Insertar(CLng(Fecha1.Tag), Fecha1.FechaCadena, Fecha2.FechaCadena, TxtMoneda1.TxtMonedaBase, CStr(TxtMoneda2.Text), CInt(FlatCheckBox1.Checked), UsuCodigo, EmpCodigo) Then
+            If sentenciasPuntos.Insertar(CLng(Fecha1.Tag), Fecha1.FechaCadena, Fecha2.FechaCadena, TxtMoneda1.TxtMonedaBase, CStr(TxtMoneda2.TxtMonedaBase), CInt(FlatCheckBox1.Checked), UsuCodigo, EmpCodigo) Then
                 Mensaje("Registro guardado correctamente")
             Else
                 Mensaje("El registro no se ha guardado")
