@@ -136,11 +136,12 @@ Partial Public Class ConfirmaTransferencias
             TxtMoneda2.DataBindings.Clear()
             TxtMoneda1.TextoSQL(TxtMoneda1.Text)
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
-        Catch
-        Finally
             If TxtMoneda1.Text.Length = 0 Or TxtMoneda2.Text.Length = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & Fecha1.FechaCadena & " , por favor ingrese una", WinPopup1)
             End If
+        Catch ex As Exception
+            Mensaje(ex.Message, WinPopup1)
+        Finally
 
         End Try
 
