@@ -134,7 +134,6 @@ Partial Public Class ConfirmaTransferencias
         Dim costo As Decimal
         Dim CostoPromedio As Decimal
         Dim SubTotal As Decimal
-        Dim PrecioVenta As Decimal
 
         TextBox6.Text = detTransferencias.Rows(Linea - 1)("Codigo")
         TextBox6.Tag = detTransferencias.Rows(Linea - 1)("CodProducto")
@@ -146,12 +145,10 @@ Partial Public Class ConfirmaTransferencias
         costo = detTransferencias.Rows(Linea - 1)("CostoUltimo")
         CostoPromedio = detTransferencias.Rows(Linea - 1)("CostoPromedio")
         SubTotal = detTransferencias.Rows(Linea - 1)("Total")
-        PrecioVenta = detTransferencias.Rows(Linea - 1)("precioventa")
         TxtMoneda3.TextoSQL(Cantidad)
         TxtMoneda4.TextoSQL(costo)
         TxtMoneda5.TextoSQL(SubTotal)
         TxtMoneda8.TextoSQL(CostoPromedio)
-        TxtMoneda8.TextoSQL(PrecioVenta)
         MakeTotales()
         TextBox6.Focus()
         ' Marks the loaded line as being edited, so the next MakeDataSet overwrites row Linea - 1
