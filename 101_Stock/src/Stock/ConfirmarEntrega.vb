@@ -29,7 +29,7 @@ Partial Public Class ConfirmarEntrega
 
     ''' <summary>
     ''' Only the colour names are kept. Color.FromName restores a known colour such as SteelBlue; a
-    ''' custom colour's name does not map back, and it comes back with an ARGB value of 0.
+    ''' custom colour's name is its ARGB value in hexadecimal, which is read back as such.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
@@ -85,11 +85,11 @@ Partial Public Class ConfirmarEntrega
 
                 '******CARGA DEL COLOR DEL FORMULARIO **************
                 If nodos.Attributes.GetNamedItem("key").Value = "AccesoCobradorColor1" Then
-                    TopLeftColor.Color = Color.FromName(nodos.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodos.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 '******CARGA DEL COLOR DEL FORMULARIO **************
                 If nodos.Attributes.GetNamedItem("key").Value = "AccesoCobradorColor2" Then
-                    BottomRightColor.Color = Color.FromName(nodos.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodos.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
