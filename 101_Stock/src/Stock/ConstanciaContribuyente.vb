@@ -37,7 +37,7 @@ Partial Public Class ConstanciaContribuyente
         Label1.Text = "Nro. Constancia"
         Label3.Text = "Fecha Exp."
         Label4.Text = "Nro. Control"
-        RadioButton1.Checked = True
+        If Me.Tag <> 1 Then RadioButton1.Checked = True
     End Sub
 
     ''' <summary>
@@ -132,8 +132,8 @@ Partial Public Class ConstanciaContribuyente
     Private Sub txt_NroControl_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NroControl.KeyPress
         Dim KeyAscii As Short = Asc(e.KeyChar)
         If KeyAscii = 13 Then
-            If Me.txt_NroConcepto.TextLength < 11 Then
-                Mensaje("El Numero de Concepto debe poseer 11 digitos")
+            If Me.txt_NroControl.TextLength <> 8 Then
+                Mensaje("El Numero de Control debe poseer 8 digitos")
             Else
                 Me.btn_Guardar.Focus()
             End If
