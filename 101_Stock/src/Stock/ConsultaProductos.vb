@@ -669,7 +669,7 @@ Partial Public Class ConsultaProductos
 
     ''' <summary>
     ''' A currency with 0 DECIMALES rounds prices to whole units, and any other uses
-    ''' CANDECIMALESIMPORTE. Every exception is swallowed, and an empty TextBox6 afterwards triggers
+    ''' CANDECIMALESIMPORTE. Any exception is shown to the user, and an empty TextBox6 afterwards triggers
     ''' the warning.
     ''' </summary>
     Private Sub MonedaPredeterminada()
@@ -690,7 +690,7 @@ Partial Public Class ConsultaProductos
                 candecimales = CANDECIMALESIMPORTE
             End If
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
             If TextBox6.Text = "" Then
                 Mensaje("No existe una moneda predeterminada, por favor ingrese una")
