@@ -620,11 +620,14 @@ Partial Public Class ConsultaProductosConPedido
     Private Sub cargarPedido(ByVal codProducto As Long)
         Dim cantidad, fechaEstimada As String
         dr = sentProducto.recorrerPedido(codProducto)
-        While dr.Read
-            cantidad = dr.Item("CANTIDAD")
-            fechaEstimada = dr.Item("FECHAESTIMADA")
-        End While
-        dr.Close()
+        Try
+            While dr.Read
+                cantidad = dr.Item("CANTIDAD")
+                fechaEstimada = dr.Item("FECHAESTIMADA")
+            End While
+        Finally
+            dr.Close()
+        End Try
 
         Me.TxtMoneda4.DataBindings.Clear()
         Me.TextBox2.DataBindings.Clear()
@@ -847,8 +850,8 @@ Partial Public Class ConsultaProductosConPedido
     End Sub
 
     ''' <summary>
-    ''' Sets the default currency, whose rate in TxtMoneda1 is the divisor in CargarGrilla. The bare
-    ''' Catch hides every error; only an empty currency number is reported.
+    ''' Sets the default currency, whose rate in TxtMoneda1 is the divisor in CargarGrilla. Any
+    ''' error is shown in a message box, and an empty currency number is also reported.
     ''' </summary>
     Private Sub MonedaPredeterminada()
         Try
@@ -868,7 +871,8 @@ Partial Public Class ConsultaProductosConPedido
             End If
 
 
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             If Me.TextBox6.Text = "" Then
                 Me.Mensaje("No existe una moneda predeterminada, por favor ingrese una")
