@@ -332,10 +332,10 @@ Partial Public Class ConsultaResumenVentaCliente
 
             If txtCliente.Text.Trim <> "" Then
 
-                txtCliente.Tag = sentFuncion.Validar_Tabla("CODCLIENTE", "CLIENTES", "NUMCLIENTE", txtCliente.Text.Trim, 1, True)
+                txtCliente.Tag = sentFuncion.Validar_Tabla("CODCLIENTE", "CLIENTES", "NUMCLIENTE", txtCliente.Text.Trim, EmpCodigo, True)
 
-                txtCliente.Text = sentFuncion.Descripcion_Tabla("NUMCLIENTE", "CLIENTES", "CODCLIENTE", txtCliente.Tag, 1, True)
-                lblCliente.Text = sentFuncion.Descripcion_Tabla("RTRIM(APELLIDO)+', '+ RTRIM(NOMBRE)", "CLIENTES", "CODCLIENTE", txtCliente.Tag, 1, True)
+                txtCliente.Text = sentFuncion.Descripcion_Tabla("NUMCLIENTE", "CLIENTES", "CODCLIENTE", txtCliente.Tag, EmpCodigo, True)
+                lblCliente.Text = sentFuncion.Descripcion_Tabla("RTRIM(APELLIDO)+', '+ RTRIM(NOMBRE)", "CLIENTES", "CODCLIENTE", txtCliente.Tag, EmpCodigo, True)
             Else
 
                 txtCliente.Tag = 0
@@ -496,10 +496,10 @@ Partial Public Class ConsultaResumenVentaCliente
     Private Sub txtCliente_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCliente.Validated
         If txtCliente.Text.Trim <> "" Then
 
-            txtCliente.Tag = sentFuncion.Validar_Tabla("CODCLIENTE", "CLIENTES", "NUMCLIENTE", txtCliente.Text.Trim, 1, True)
+            txtCliente.Tag = sentFuncion.Validar_Tabla("CODCLIENTE", "CLIENTES", "NUMCLIENTE", txtCliente.Text.Trim, EmpCodigo, True)
 
-            txtCliente.Text = sentFuncion.Descripcion_Tabla("NUMCLIENTE", "CLIENTES", "CODCLIENTE", txtCliente.Tag, 1, True)
-            lblCliente.Text = sentFuncion.Descripcion_Tabla("RTRIM(APELLIDO)+', '+ RTRIM(NOMBRE)", "CLIENTES", "CODCLIENTE", txtCliente.Tag, 1, True)
+            txtCliente.Text = sentFuncion.Descripcion_Tabla("NUMCLIENTE", "CLIENTES", "CODCLIENTE", txtCliente.Tag, EmpCodigo, True)
+            lblCliente.Text = sentFuncion.Descripcion_Tabla("RTRIM(APELLIDO)+', '+ RTRIM(NOMBRE)", "CLIENTES", "CODCLIENTE", txtCliente.Tag, EmpCodigo, True)
         Else
 
             txtCliente.Tag = 0
