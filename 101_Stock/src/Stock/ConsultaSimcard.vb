@@ -186,12 +186,16 @@ Partial Public Class ConsultaSimcard
     End Sub
 
     Private Sub consultardatos()
-        TextBox1.Tag = Principal.funcion.Validar_Tabla("CODSIMCARD", "SIMCCARDSTOCK", "NUMSINCARD", TextBox1.Text.Replace("'", "''") & "'--", EmpCodigo)
+        TextBox1.Tag = Principal.funcion.Validar_Tabla("CODSIMCARD", "SIMCCARDSTOCK", "NUMSINCARD", TextBox1.Text.Replace("'", "''"), EmpCodigo)
         If TextBox1.Tag > 0 Then
             dr = sentconsultar.drSimcard(TextBox1.Tag)
-            If dr.HasRows = True Then
-                llenardatos()
-            End If
+            Try
+                If dr.HasRows = True Then
+                    llenardatos()
+                End If
+            Finally
+                dr.Close()
+            End Try
 
 
         End If
@@ -556,7 +560,7 @@ Partial Public Class ConsultaSimcard
     Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
 
         If TextBox1.Text.Trim.Length > 0 Then
-            If funcion.Validar_Tabla("CODSIMCARD", "SIMCCARDSTOCK", "NUMSINCARD = '" & TextBox1.Text.Replace("'", "''") & "'----", "", EmpCodigo) = 0 Then
+            If funcion.Validar_Tabla("CODSIMCARD", "SIMCCARDSTOCK", "NUMSINCARD", TextBox1.Text.Replace("'", "''"), EmpCodigo) = 0 Then
                 Mensaje("Número de Simcard no existe...", Nothing)
                 TextBox1.Focus()
             Else
