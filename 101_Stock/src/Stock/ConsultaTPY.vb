@@ -62,10 +62,10 @@ Partial Public Class ConsultaTPY
                     End If
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = Name.ToString + "Color1" Then
-                    TopLeftColor.Color = Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = Name.ToString + "Color2" Then
-                    BottomRightColor.Color = Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -168,12 +168,16 @@ Partial Public Class ConsultaTPY
     End Sub
 
     Private Sub consultardatos()
-        TextBox1.Tag = Principal.funcion.Validar_Tabla("CODTPY", "TPYSTOCK", "NUMPTY", Replace(TextBox1.Text, "'", "''") & "'--", CStr(EmpCodigo))
+        TextBox1.Tag = Principal.funcion.Validar_Tabla("CODTPY", "TPYSTOCK", "NUMPTY", Replace(TextBox1.Text, "'", "''"), CStr(EmpCodigo))
         If TextBox1.Tag > 0 Then
             dr = sentconsultar.drconsulta(CLng(TextBox1.Tag))
-            If (dr.HasRows) Then
-                llenardatos()
-            End If
+            Try
+                If (dr.HasRows) Then
+                    llenardatos()
+                End If
+            Finally
+                If Not dr.IsClosed Then dr.Close()
+            End Try
         End If
     End Sub
 
@@ -466,7 +470,7 @@ Partial Public Class ConsultaTPY
                 Fecha3.Focus()
                 e.Handled = True
             Case Keys.Down
-                TextBox1.Focus()
+                TextBox10.Focus()
                 e.Handled = True
         End Select
     End Sub
@@ -474,10 +478,10 @@ Partial Public Class ConsultaTPY
     Private Sub TextBox10_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox10.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                Fecha3.Focus()
+                Fecha4.Focus()
                 e.Handled = True
             Case Keys.Down
-                Fecha4.Focus()
+                TextBox1.Focus()
                 e.Handled = True
         End Select
     End Sub
