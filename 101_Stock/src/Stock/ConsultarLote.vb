@@ -272,6 +272,7 @@ Partial Public Class ConsultarLote
         If txtComprobante.Text.Trim() = "" Then
             Mensaje("Ingrese Tipo de Comprobante")
             txtComprobante.Focus()
+            Exit Function
         End If
         Return True
     End Function
