@@ -594,7 +594,7 @@ Partial Public Class ControlCargaSucursal
     Private Sub TextBox9_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox9.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox8.Focus()
+                TextBox2.Focus()
                 e.Handled = True
             Case Keys.Down
                 TextBox10.Focus()
@@ -909,9 +909,9 @@ Partial Public Class ControlCargaSucursal
         Dim resumendetalle As Integer
 
         If FlatRadioButton10.Checked Then
-            resumendetalle = 1
+            resumenlineal = 1
         ElseIf FlatRadioButton11.Checked Then
-            resumendetalle = 0
+            resumenlineal = 0
         End If
 
         ver = New VerInformes
@@ -955,7 +955,7 @@ Partial Public Class ControlCargaSucursal
 
     ''' <summary>
     ''' Loads the selling rate for the currency in TextBox19.Tag on Fecha2's date. If no row comes
-    ''' back, Rows(0) throws, the exception is swallowed, and TxtMoneda1 keeps its previous text.
+    ''' back, Rows(0) throws, the exception is caught, and TxtMoneda1 is cleared.
     ''' The rate is read only here, so later changes to Fecha2 do not refresh it.
     ''' </summary>
     Private Sub MonedaCotizacion()
@@ -965,10 +965,11 @@ Partial Public Class ControlCargaSucursal
             TxtMoneda1.TextoSQL(d_moneda.Rows(0).Item("COTIZACION1VENTA"))
 
         Catch ex As Exception
+            TxtMoneda1.Text = ""
         Finally
             ' This runs in Finally, so a zero rate prompts the user whether or not the lookup
             ' succeeded.
-            If TxtMoneda1.Text = 0 Or TxtMoneda1.Text = "" Then
+            If TxtMoneda1.Text = "" OrElse TxtMoneda1.Text = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & Fecha2.FechaCadena & " , por favor ingrese una")
             End If
         End Try
