@@ -654,8 +654,7 @@ Partial Public Class ControlCargaTransferenciaCheckeada
         ' makes sense appended after an existing condition, in a query that defines the aliases
         ' SO, SD, T and TRA.
         condiciones = ""
-        ' When CheckBox3 is checked nothing is added and condiciones stays empty.
-        If (CheckBox3.Checked = False) Then
+        ' CheckBox3 chooses between transfers with checked detail lines and transfers without them.
             condiciones = sentFuncion.armar_condiciones_informe(condiciones, "SO.NUMSUCURSAL", TextBox1, TextBox2, 10, 0)
 
             ' Destination branches are compared as quoted text. Single quotes are doubled so a
@@ -686,9 +685,9 @@ Partial Public Class ControlCargaTransferenciaCheckeada
                 condiciones = condiciones & "AND TRA.FECHATRANSFERENCIA <= CAST(" & "'" & TextBox16.Text.Trim & "' AS DATETIME) "
             End If
 
-            ' Texto hides CheckBox1 and no code in this form checks it. So the branch that demands
-            ' zero detail lines with CODUSUARIOCHECK set is the one normally taken.
-            If CheckBox1.Checked = True Then
+            ' Texto hides CheckBox1 and no code in this form checks it. So CheckBox3 decides whether
+            ' at least one or zero detail lines with CODUSUARIOCHECK set are required.
+            If CheckBox1.Checked = True Or CheckBox3.Checked = True Then
                 condiciones = condiciones + " AND (SELECT COUNT (*) " & _
                               " FROM TRANSFERENCIASDETALLE TR " & _
                               "WHERE TR.CODTRANSFERENCIA = TRA.CODTRANSFERENCIA " & _
@@ -700,7 +699,6 @@ Partial Public Class ControlCargaTransferenciaCheckeada
                               " AND TR.CODUSUARIOCHECK IS NOT NULL) = 0 "
             End If
 
-        End If
     End Sub
 
     Function Validaciones() As Boolean
