@@ -196,7 +196,7 @@ Partial Public Class ControlChequesClientes
             Me.txtClienteDesde.Focus()
         End If
         If nav = 42 Then
-            Principal.Mensaje(Me.Fecha1.Mensaje)
+            Principal.Mensaje(Me.Fecha2.Mensaje)
         End If
     End Sub
 
@@ -309,10 +309,10 @@ Partial Public Class ControlChequesClientes
     End Sub
 
     Public Function Validaciones() As Boolean
-        ' Client numbers are compared as strings, character by character, so "10" sorts before
-        ' "9".
+        ' Client numbers are compared as numbers when both are numeric, otherwise as strings,
+        ' character by character.
         If Me.txtClienteDesde.Text.Trim.Length <> 0 And Me.txtClienteHasta.Text.Trim.Length <> 0 Then
-            If Me.txtClienteDesde.Text > Me.txtClienteHasta.Text Then
+            If (IsNumeric(Me.txtClienteDesde.Text) AndAlso IsNumeric(Me.txtClienteHasta.Text) AndAlso CDec(Me.txtClienteDesde.Text) > CDec(Me.txtClienteHasta.Text)) OrElse (Not (IsNumeric(Me.txtClienteDesde.Text) AndAlso IsNumeric(Me.txtClienteHasta.Text)) AndAlso Me.txtClienteDesde.Text > Me.txtClienteHasta.Text) Then
                 Principal.Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 Me.txtClienteHasta.Focus()
                 Return False
