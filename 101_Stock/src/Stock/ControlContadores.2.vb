@@ -144,15 +144,15 @@ Partial Public Class ControlContadores
 
         Dim Listo As Boolean = False
 
-        ' Nothing is appended when criterion 1 is empty, so the query keeps its default order.
+        ' Nothing is appended when no criterion is set, so the query keeps its default order.
         ' Otherwise the text is added to whatever condiciones already holds, so it must run after
         ' any filter text. Branch number always sorts first. Example: FECHA ascending, then
-        ' PROVEEDOR descending, gives " ORDER BY NUMSUCURSAL,  FECHACOMPRA, APELLIDO  DESC".
-        If Trim(criterio1).Length <> 0 Then
-            condiciones &= " ORDER BY NUMSUCURSAL, "
+        ' PROVEEDOR descending, gives " ORDER BY NUMSUCURSAL, FECHACOMPRA, APELLIDO  DESC".
+        If Trim(criterio1 & criterio2 & criterio3 & criterio4).Length <> 0 Then
+            condiciones &= " ORDER BY NUMSUCURSAL"
 
             If Trim(criterio1).Length <> 0 Then
-                condiciones &= " " & criterio1 & ""
+                condiciones &= ", " & criterio1 & ""
                 ' An unchecked box means descending; each box pairs with the criterion of the same
                 ' order (4 with 1, 7 with 4).
                 If CheckBox4.Checked = False Then
