@@ -54,7 +54,7 @@ Partial Public Class ControlCreditosClientes
     ''' <summary>
     ''' Appends the ORDER BY to whatever is already in condiciones, so the rest of the query must be
     ''' built first. For example, criterion 1 FECHA unchecked and criterion 2 PRODUCTO checked give
-    ''' " ORDER BY NUMSUCURSAL,  FECHACOMPRA DESC, DESPRODUCTO ".
+    ''' " ORDER BY NUMSUCURSAL, FECHACOMPRA DESC, DESPRODUCTO ".
     ''' </summary>
     Sub ArmarOrden()
         'para armar el order by
@@ -140,11 +140,11 @@ Partial Public Class ControlCreditosClientes
         Dim yahay As Boolean
         yahay = False
         'ahora en el string tengo hasta 4 campos del order by y armo la sentencia
-        If (Trim(cadena1).Length <> 0) Then 'si hay campos en cadena1 a cadena4 entonces armo el order by
+        If (Trim(cadena1 & cadena2 & cadena3 & cadena4).Length <> 0) Then 'si hay campos en cadena1 a cadena4 entonces armo el order by
             ' NUMSUCURSAL always leads the ordering, ahead of the chosen criteria.
-            condiciones = condiciones & " ORDER BY NUMSUCURSAL, "
+            condiciones = condiciones & " ORDER BY NUMSUCURSAL"
             If (Trim(cadena1).Length <> 0) Then
-                condiciones = condiciones & " " & cadena1 & ""
+                condiciones = condiciones & ", " & cadena1 & ""
                 ' An unchecked box means descending; a checked box adds nothing, so the database
                 ' default ascending order applies.
                 If (CheckBox4.Checked = False) Then
