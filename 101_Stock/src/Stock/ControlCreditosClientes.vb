@@ -256,8 +256,9 @@ Partial Public Class ControlCreditosClientes
     End Sub
 
     ''' <summary>
-    ''' Stops at the first failing check and focuses that field. Ranges are compared as text, not
-    ''' numbers: "9" &gt; "10", so desde 9 with hasta 10 is refused.
+    ''' Stops at the first failing check and focuses that field. Ranges are compared as text, as
+    ''' ArmarCondicion's filter compares these VARCHAR columns: "9" &gt; "10", so desde 9 with
+    ''' hasta 10 is refused.
     ''' </summary>
     Public Function Validaciones() As Boolean
 
@@ -347,7 +348,7 @@ Partial Public Class ControlCreditosClientes
         End Try
     End Sub
     ''' <summary>
-    ''' The rate is looked up for Fecha2's date. A missing row throws and is swallowed. Finally
+    ''' The rate is looked up for Fecha2's date. A missing row throws and empties the box. Finally
     ''' warns when the box is empty or zero.
     ''' </summary>
     Private Sub MonedaCotizacion()
@@ -356,6 +357,7 @@ Partial Public Class ControlCreditosClientes
             tabla_moneda = funcion.Moneda_Cotizacion(EmpCodigo, TextBox19.Tag, Fecha2.FechaCadena).Tables("Table")
             TxtMoneda1.TextoSQL(tabla_moneda.Rows(0).Item("COTIZACION1VENTA"))
         Catch ex As Exception
+            TxtMoneda1.Text = ""
         Finally
             If TxtMoneda1.Text = "" OrElse TxtMoneda1.Text = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & Fecha2.FechaCadena & " , por favor ingrese una")
