@@ -6,7 +6,7 @@ Partial Class ControlEnvioRemisión
 
 	''' <summary>
 	''' Color1 and Color2 keep the colour names that _Closing writes back. Configuraciones reads
-	''' them back with Color.FromName.
+	''' them back with AColor, which also reads the hex ARGB value a custom colour is saved as.
 	''' </summary>
 	Private Sub ColorChanged(sender As Object, e As EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
 		Me.Refresh()
@@ -66,11 +66,11 @@ Partial Class ControlEnvioRemisión
 				End If
 				If nodoColor.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
 					'Color1:
-					TopLeftColor.Color = Color.FromName(nodoColor.Attributes.GetNamedItem("value").Value.ToString)
+					TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodoColor.Attributes.GetNamedItem("value").Value.ToString)
 				End If
 				If nodoColor.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
 					'Color2:
-					BottomRightColor.Color = Color.FromName(nodoColor.Attributes.GetNamedItem("value").Value.ToString)
+					BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodoColor.Attributes.GetNamedItem("value").Value.ToString)
 				End If
 			End If
 		Next
