@@ -80,6 +80,7 @@ Partial Public Class ControlEnvioRemisión
             TxtMoneda1.TextoSQL(DS.Rows(0)("COTIZACION1VENTA"))
 
         Catch ex As Exception
+            TxtMoneda1.Text = ""
 
         Finally
             ' An empty rate and a zero rate both count as missing.
