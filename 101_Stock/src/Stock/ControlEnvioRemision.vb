@@ -502,7 +502,8 @@ txtNumSucursalHasta.Text, lblDescripSucursalHasta.Text,
     Public Function Validaciones() As Boolean
 
         If (txtNumSucursalDesde.Text.Trim.Length <> 0 And txtNumSucursalHasta.Text.Trim.Length <> 0) Then
-            ' This compares the text as typed, not as numbers.
+            ' This compares the text as typed, not as numbers, as the filter on the VARCHAR
+            ' NUMSUCURSAL does in ArmarCondicion.
             If (txtNumSucursalDesde.Text > txtNumSucursalHasta.Text) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 txtNumSucursalHasta.Focus()
@@ -550,9 +551,12 @@ txtNumSucursalHasta.Text, lblDescripSucursalHasta.Text,
         End If
 
         ' The times are checked only with the recording date, since only then do they take part in
-        ' the filter. They are compared without their dates.
+        ' the filter. When both dates are given, each time is compared together with its date.
         If (FlatCheckBox1.Checked = True) Then
-            If (CDate(DateTimePicker2.Text) < CDate(DateTimePicker1.Text)) Then
+            Dim ambas As Boolean = (Fecha1.FechaCadena <> "" And Fecha2.FechaCadena <> "")
+            Dim desde As Date = If(ambas, Fecha1.FechaDate.Date, Date.MinValue).Add(CDate(DateTimePicker1.Text).TimeOfDay)
+            Dim hasta As Date = If(ambas, Fecha2.FechaDate.Date, Date.MinValue).Add(CDate(DateTimePicker2.Text).TimeOfDay)
+            If (hasta < desde) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 DateTimePicker2.Focus()
                 Return False
