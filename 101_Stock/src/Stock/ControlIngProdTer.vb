@@ -485,11 +485,11 @@ Partial Public Class ControlIngProdTer
     End Sub
 
     Private Sub TextBoX5_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox5.Validated
-        Call Mensaje(sentFuncion.descripcion_rango(TextBox5, Label20, "NUMVENDEDOR", "VENDEDOR", "DESVENDEDOR", EmpCodigo))
+        Call Mensaje(sentFuncion.descripcion_rango(TextBox5, Label20, "NUMTIPOTARJE", "TIPOTARJETA", "DESTARJETA", EmpCodigo))
     End Sub
 
     Private Sub TextBoX6_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox6.Validated
-        Call Mensaje(sentFuncion.descripcion_rango(TextBox6, Label32, "NUMVENDEDOR", "VENDEDOR", "DESVENDEDOR", EmpCodigo))
+        Call Mensaje(sentFuncion.descripcion_rango(TextBox6, Label32, "NUMTIPOTARJE", "TIPOTARJETA", "DESTARJETA", EmpCodigo))
     End Sub
 #End Region
 
