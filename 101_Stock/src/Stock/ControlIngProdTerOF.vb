@@ -407,11 +407,11 @@ Partial Public Class ControlIngProdTerOF
         Mensaje(Fecha2.Mensaje)
     End Sub
     Private Sub TextBoX5_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox5.Validated
-        Mensaje(sentFuncion.descripcion_rango(TextBox5, Label20, "NUMVENDEDOR", "VENDEDOR", "DESVENDEDOR", EmpCodigo))
+        Mensaje(sentFuncion.descripcion_rango(TextBox5, Label20, "NUMTIPOTARJE", "TIPOTARJETA", "DESTARJETA", EmpCodigo))
     End Sub
 
     Private Sub TextBoX6_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox6.Validated
-        Mensaje(sentFuncion.descripcion_rango(TextBox6, Label32, "NUMVENDEDOR", "VENDEDOR", "DESVENDEDOR", EmpCodigo))
+        Mensaje(sentFuncion.descripcion_rango(TextBox6, Label32, "NUMTIPOTARJE", "TIPOTARJETA", "DESTARJETA", EmpCodigo))
     End Sub
     Private Sub cmdMostrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMostrar.Click
         If Validaciones() = True Then
