@@ -676,6 +676,9 @@ Partial Public Class ControlMIC
             ' Compares the untrimmed texts as strings, the same text ordering the SQL range uses.
             If TextBox1.Text > TextBox2.Text Then Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....") : TextBox2.Focus() : Exit Function
         End If
+        If TextBox3.Text.Trim.Length <> 0 And TextBox4.Text.Trim.Length <> 0 Then
+            If TextBox3.Text > TextBox4.Text Then Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....") : TextBox4.Focus() : Exit Function
+        End If
         If TextBox7.Text.Trim.Length <> 0 And TextBox8.Text.Trim.Length <> 0 Then
             If TextBox7.Text > TextBox8.Text Then Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....") : TextBox8.Focus() : Exit Function
         End If
