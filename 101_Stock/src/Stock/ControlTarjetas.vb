@@ -370,7 +370,7 @@ Partial Public Class ControlTarjetas
     Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox6.Focus()
+                TextBox4.Focus()
             Case Keys.Down
                 TextBox2.Focus()
         End Select
