@@ -253,6 +253,7 @@ Partial Public Class ConversionFactElec
         Dim sumamonto As Integer = 0
         Dim sumacant As Int16 = 0
         Dim marcar As Boolean = ChbMarcar.Checked
+        If dtFacturas Is Nothing Then Exit Sub
 
         Dim accion As String = If(marcar, "marcar", "desmarcar")
         Dim resultado As DialogResult = MessageBox.Show($"¿Está seguro de que desea {accion} todas las filas?", "Confirmación", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
@@ -583,13 +584,14 @@ Partial Public Class ConversionFactElec
         Dim sumamonto As Integer
 
         If e.ColumnIndex = DGVRem.Columns("Convertir").Index AndAlso e.RowIndex >= 0 Then
-            ' e.RowIndex indexes dtFacturas.Rows directly, which matches only while the grid shows
-            ' rows in table order. The table value is toggled here because the cell's own edit is
+            ' The clicked grid row's bound table row is used, so sorting does not change which
+            ' row is toggled. The table value is toggled here because the cell's own edit is
             ' not yet committed when CellContentClick fires, and the totals read the table.
-            If dtFacturas.Rows(e.RowIndex)("Convertir") = 1 Then
-                dtFacturas.Rows(e.RowIndex)("Convertir") = 0
+            Dim filaVenta As DataRow = DirectCast(DGVRem.Rows(e.RowIndex).DataBoundItem, DataRowView).Row
+            If filaVenta("Convertir") = 1 Then
+                filaVenta("Convertir") = 0
             Else
-                dtFacturas.Rows(e.RowIndex)("Convertir") = 1
+                filaVenta("Convertir") = 1
             End If
             sumamonto = 0
             For Each row As DataRow In dtFacturas.Rows
@@ -677,6 +679,7 @@ Partial Public Class ConversionFactElec
                 Me.TxtCargar.Focus()
             End If
         End If
+        If charKey = 0 Then e.Handled = True
     End Sub
 End Class
 End Namespace
