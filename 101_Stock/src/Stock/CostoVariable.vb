@@ -653,7 +653,7 @@ Partial Public Class CostoVariable
             Case Keys.Up
                 Fecha2.Focus()
             Case Keys.Down
-                TextBox5.Focus()
+                TextBox1.Focus()
         End Select
     End Sub
 
@@ -875,9 +875,16 @@ Partial Public Class CostoVariable
             End If
         End If
 
-            ' Implicit conversion from text. An empty or non-numeric amount throws here, and
-            ' nothing catches it.
-            Dim listPrecioVenta As Decimal = TxtMoneda1.Text
+            ' Implicit conversion from text. An empty or non-numeric amount is reported and
+            ' the save stops.
+            Dim listPrecioVenta As Decimal
+            Try
+                listPrecioVenta = TxtMoneda1.Text
+            Catch ex As InvalidCastException
+                Mensaje("Ingrese un costo variable válido")
+                TxtMoneda1.Focus()
+                Exit Sub
+            End Try
 
             TxtMoneda1.Enabled = True
 
