@@ -22,6 +22,7 @@ Partial Public Class CuentasSucursales
     Dim candecimales As Integer
     Dim codmoneda As Long
     Dim enoferta As Byte = 0
+    Dim limpiando As Boolean = False
 
 #Region " Area de Configuracion "
 
@@ -187,8 +188,10 @@ Partial Public Class CuentasSucursales
         TxtConta3.Text = ""
         TxtConta3.Reset = True
         TxtConta3.Mask = TxtConta3.Mask
+        limpiando = True
         CheckBox1.Checked = False
         CheckBox1.Checked = False
+        limpiando = False
     End Sub
 
 
@@ -478,10 +481,12 @@ Partial Public Class CuentasSucursales
             Else
 
                 Mensaje("Registro no fue Eliminado")
+                frmEliminar.Dispose()
                 Exit Sub
 
             End If
         End If
+        frmEliminar.Dispose()
     End Sub
 
     Sub Primero()
@@ -699,10 +704,10 @@ Partial Public Class CuentasSucursales
     Private Sub CargarGrilla()
         If dGdetalle.Visible = True And TextBox1.Text <> "" Then
             DGStyle()
-            ds = sentCuentasSucursales.CargarCUENTASUCURSAL(CType(TextBox1.Tag, Long), 0, EmpCodigo)
-            dGdetalle.DataSource = ds.Tables("Table")
+            Dim dsGrilla As DataSet = sentCuentasSucursales.CargarCUENTASUCURSAL(CType(TextBox1.Tag, Long), 0, EmpCodigo)
+            dGdetalle.DataSource = dsGrilla.Tables("Table")
 
-            dtprecio = CType(ds.Tables("Table"), DataTable)
+            dtprecio = CType(dsGrilla.Tables("Table"), DataTable)
             CalcularAncho(dGdetalle)
 
         End If
@@ -995,6 +1000,7 @@ Partial Public Class CuentasSucursales
         If frmEliminar.DialogResult = Windows.Forms.DialogResult.Yes Then
             If TextBox2.Text = "" Then
                 Me.Mensaje("No ha elegido una sucursal a eliminar")
+                frmEliminar.Dispose()
                 Exit Sub
             Else
                 If sentCuentasSucursales.EliminarCUENTASUCURSAL(CType(TextBox2.Tag, Integer), CType(TextBox1.Tag, Integer), EmpCodigo) Then
@@ -1077,7 +1083,7 @@ Partial Public Class CuentasSucursales
             Mensaje("Ingrese el precio de oferta para el producto")
         Else
             enoferta = 0
-            If Not sentCuentasSucursales.MODIFICAR_PRODUCTO(CType(TextBox1.Tag, Long), enoferta) Then
+            If Not limpiando AndAlso Not sentCuentasSucursales.MODIFICAR_PRODUCTO(CType(TextBox1.Tag, Long), enoferta) Then
                 Mensaje("Producto no modificado")
             End If
         End If
