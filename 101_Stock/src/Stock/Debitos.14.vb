@@ -617,28 +617,31 @@ Partial Public Class Debitos
 
             Dim codPresupuesto As Long
             codPresupuesto = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", "PED", EmpCodigo)
+            nomImpresora = ""
             If codPresupuesto = 0 Then
                 Mensaje("Debe tener el tipo de comprobante PED - PEDIDO asignado a una impresora y para su máquina...")
             Else
                 Try
                     ' The printer is chosen by voucher type, machine IP, company and branch. Each
                     ' row read overwrites nomImpresora, so the last row returned wins. Any
-                    ' exception from the query or the read is caught and ignored.
+                    ' exception from the query or the read is caught and reported.
                     dr = sentdetpc.Ultimo(codPresupuesto, IpMaquina, EmpCodigo, SucCodigo)
                     Try
                         Do While dr.Read()
                             nomImpresora = dr("impresora")
                         Loop
                     Catch
+                        Throw
                     Finally
                         ' The reader is closed even when a read fails.
                         dr.Close()
                     End Try
-                Catch
+                Catch ex As Exception
+                    nomImpresora = ""
+                    Mensaje(ex.Message)
                 End Try
             End If
-            ' nomImpresora is a form field, so if no row was read it still holds whatever it held
-            ' before.
+            ' nomImpresora is cleared before the lookup, so if no row was read it is empty.
             If nomImpresora = "" Then
                 Mensaje("No ha seleccionado una impresora")
             Else
