@@ -269,6 +269,7 @@ Partial Public Class Debitos
         pathnombre = pathnombre & "\" & nombrereport & ".rpt"
 
         oReporte = New CrystalDecisions.CrystalReports.Engine.ReportDocument
+        Try
 
         oReporte.Load(pathnombre)
 
@@ -296,6 +297,10 @@ Partial Public Class Debitos
         oReporte.PrintOptions.PrinterName = nomImpresora
         ' One uncollated copy; start and end page 0 print every page.
         oReporte.PrintToPrinter(1, False, 0, 0)
+        Finally
+            oReporte.Close()
+            oReporte.Dispose()
+        End Try
     End Sub
 
     Public Sub Impfactura(ByVal nomImpresora As String)
@@ -329,6 +334,7 @@ Partial Public Class Debitos
         pathnombre = pathnombre & "\" & nombrereport & ".rpt"
 
         oReporte = New CrystalDecisions.CrystalReports.Engine.ReportDocument
+        Try
 
         oReporte.Load(pathnombre)
 
@@ -340,6 +346,10 @@ Partial Public Class Debitos
 
         oReporte.PrintOptions.PrinterName = nomImpresora
         oReporte.PrintToPrinter(0, False, 0, 0)
+        Finally
+            oReporte.Close()
+            oReporte.Dispose()
+        End Try
     End Sub
 
 
