@@ -132,7 +132,7 @@ Partial Public Class Debitos
             End If
 
             For i2 As Integer = 0 To dgMaquina.Rows.Count - 1
-                If dtMaq.Rows(i)("Cod") = dgMaquina(1, i2).Value Then
+                If Not IsDBNull(dgMaquina(1, i2).Value) AndAlso dtMaq.Rows(i)("Cod") = dgMaquina(1, i2).Value Then
                     EstadoDetalle2 = 2
                     Linea_2 = i + 1
                     cont = i2
@@ -307,7 +307,7 @@ Partial Public Class Debitos
             .GridColumnStyles.Add(colum_style)
 
             colum_style = New DataGridTextBoxColumn()
-            colum_style.MappingName = "CORTADOCAN"
+            colum_style.MappingName = "CORTADO"
             colum_style.HeaderText = "CAN  "
             colum_style.Width = 50
             .GridColumnStyles.Add(colum_style)
