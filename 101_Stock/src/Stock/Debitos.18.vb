@@ -42,10 +42,9 @@ Partial Public Class Debitos
                     ' The fonts do not depend on i and are set again on every pass.
                     dgMaquina.ColumnHeadersDefaultCellStyle.Font = New Font("Microsoft Sans Serif", 7.25)
                     dgMaquina.DefaultCellStyle.Font = New Font("Microsoft Sans Serif", 6.75)
-                    ' Only passes 0 and 1 reach the ReadOnly line, and it acts on the current
-                    ' cell, not on column i.
+                    ' Only passes 0 and 1 reach the ReadOnly line, and it acts on column i.
                     If i > 1 Then Continue For
-                    dgMaquina.CurrentCell.ReadOnly = True
+                    dgMaquina.Columns(i).ReadOnly = True
                 Next
                 Dim numRows As Integer = (dtMaq.Rows.Count - 1)
                 Dim dc As New DataGridCell(numRows, 0)
@@ -341,7 +340,7 @@ Partial Public Class Debitos
     End Sub
 
     ''' <summary>
-    ''' Grano row: Down goes to TxtMoneda61, Up to TxtMoneda50.
+    ''' Grano row: Down goes to TxtMoneda61, Up to TxtMoneda41 of the Belen row.
     ''' </summary>
     Private Sub _KeyDownGrano(ByVal sender As Object, _
                 ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtMoneda57.KeyDown, TxtMoneda56.KeyDown, TxtMoneda55.KeyDown, TxtMoneda54.KeyDown, TxtMoneda53.KeyDown, TxtMoneda58.KeyDown, TxtMoneda59.KeyDown, TxtMoneda60.KeyDown, TxtMoneda50.KeyDown
@@ -349,7 +348,7 @@ Partial Public Class Debitos
             Case Keys.Down
                 TxtMoneda61.Focus()
             Case Keys.Up
-                TxtMoneda50.Focus()
+                TxtMoneda41.Focus()
         End Select
     End Sub
 
