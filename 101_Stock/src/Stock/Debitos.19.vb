@@ -9,13 +9,13 @@ Partial Public Class Debitos
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Adds every visible machine row into the totals for product codes 8, 9 and 7. Nothing here
+    ''' Adds every machine row into the totals for product codes 8, 9 and 7. Nothing here
     ''' clears the boxes first, so each run adds onto the figures already shown.
     ''' </summary>
     Private Sub dgMaquinas_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgMaquinas.Validated
-        ' VisibleRowCount counts only the rows on screen, so rows scrolled out of view are left
-        ' out. With no visible rows this is -1 and the loop does not run.
-        Dim FilaDetalle As Long = dgMaquinas.VisibleRowCount - 1
+        ' The binding's row count covers every row, including rows scrolled out of view. With no
+        ' data source or no rows this is -1 and the loop does not run.
+        Dim FilaDetalle As Long = If(dgMaquinas.DataSource Is Nothing, -1, dgMaquinas.BindingContext(dgMaquinas.DataSource, dgMaquinas.DataMember).Count - 1)
         For y2 As Long = 0 To FilaDetalle
             ' Two lookups: the machine number in column 0 gives its machine type, and that type
             ' gives the product code the Select Case branches on.
