@@ -186,6 +186,7 @@ Partial Public Class Debitos
             ultimaLinea = detVentas.Rows.Count - 1
         End If
         Dim posCelda As New DataGridCell(ultimaLinea, 0)
+        dgDetalle.CurrentCell = posCelda
     End Sub
     ''' <summary>
     ''' This builds or updates one detVentas row per product code. Prices, tax, discounts and costs
