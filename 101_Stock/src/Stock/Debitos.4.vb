@@ -62,7 +62,7 @@ Partial Public Class Debitos
         If CType(TxtMoneda6.Text, Double) = 0 And porcDesc <> 100 Or PreUltimoCostoconIVA = 0 Then
             ' The unit discount is rounded to canDecimales before it is multiplied. Example:
             ' quantity 3, price 50, 10%, 0 decimals gives 3 * (50 - 5) = 135.
-            exenta = System.Math.Round(cantidad * (precio - System.Math.Round(((precio * porcDesc) / 100), CType(canDecimales, Integer))), CType(canDecimales, Integer))
+            exenta = System.Math.Round(cantidad * (precio - System.Math.Round(((precio * porcDescAplicado) / 100), CType(canDecimales, Integer))), CType(canDecimales, Integer))
             gravada = 0
             iva = 0
             ' PreUnitConIVA is a fresh local and is still zero here, so this always sets it.
@@ -71,7 +71,7 @@ Partial Public Class Debitos
             End If
         Else
             exenta = 0
-            gravada = System.Math.Round(cantidad * (precio - System.Math.Round(((precio * porcDesc) / 100), CType(canDecimales, Integer))), CType(canDecimales, Integer))
+            gravada = System.Math.Round(cantidad * (precio - System.Math.Round(((precio * porcDescAplicado) / 100), CType(canDecimales, Integer))), CType(canDecimales, Integer))
             If PreUnitConIVA = 0 Then
                 PreUnitConIVA = precio - descuento
             End If
@@ -119,7 +119,7 @@ Partial Public Class Debitos
             detVentas.Rows(Linea - 1).Item("CodProducto") = sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", Me.TextBox9.Text, EmpCodigo)
             detVentas.Rows(Linea - 1).Item("CodMoneda") = sentFuncion.Validar_Tabla("CODMONEDA", "PRODUCTOS", "CODIGOBARRA", Me.TextBox9.Text, EmpCodigo)
             detVentas.Rows(Linea - 1).Item("LINEAPEDIDO") = lineaPedido
-            ultimaLinea = Linea - 1
+            ultimaLinea = Linea
             Linea = 0
             EstadoDetalle = 0
         Else
@@ -322,10 +322,10 @@ Partial Public Class Debitos
             ' DataGridCell takes row then column. This puts the cursor on the first column of the
             ' chosen row.
             If ultimaLinea = 0 Then
-                ultimaLinea = detVentas.Rows.Count - 1
+                ultimaLinea = detVentas.Rows.Count
             End If
 
-            Dim dgCurrentCell As New DataGridCell(ultimaLinea, 0)
+            Dim dgCurrentCell As New DataGridCell(ultimaLinea - 1, 0)
             Me.dgDetalle.CurrentCell = dgCurrentCell
 
         End If
