@@ -725,7 +725,7 @@ Partial Class Debitos
         Me.Button1.TabIndex = 517
         Me.Button1.Text = "<<F6>> Extracto del Cliente   "
         Me.Button1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.ToolTip1.SetToolTip(Me.Button1, "Modificar un Comprobante")
+        Me.ToolTip1.SetToolTip(Me.Button1, "Extracto del Cliente")
         Me.Button1.UseVisualStyleBackColor = False
         '
         'lblPedido
