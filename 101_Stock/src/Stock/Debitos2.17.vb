@@ -556,6 +556,7 @@ Partial Public Class Debitos2
         For i = 1 To cont
             acumula += detVentas.Rows(i - 1).Item("Porcencomi")
         Next
+        If cont > 0 Then promediocomision = acumula / cont
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim frm As New RangoExtractoCuentaParaClientes
