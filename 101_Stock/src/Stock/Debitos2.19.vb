@@ -302,6 +302,8 @@ Partial Public Class Debitos2
         ReportVentas.PrintOptions.PrinterName = nomImpresora
         ' One copy, all pages, no collation.
         ReportVentas.PrintToPrinter(1, False, 0, 0)
+        ReportVentas.Close()
+        ReportVentas.Dispose()
 
 
     End Sub
@@ -332,6 +334,8 @@ Partial Public Class Debitos2
         ReportVentas.SetDataSource(infor.impFacturaNuevoFormatoContinuo_NUEVO(dire, EmpCodigo, SucCodigo, CLng(TextBox1.Text), canDecimales, cantidadLineas))
         ReportVentas.PrintOptions.PrinterName = nomImpresora
         ReportVentas.PrintToPrinter(0, False, 0, 0)
+        ReportVentas.Close()
+        ReportVentas.Dispose()
     End Sub
 
 #End Region
