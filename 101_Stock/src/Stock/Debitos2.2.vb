@@ -148,7 +148,7 @@ Partial Public Class Debitos2
         End If
         pDescuento = LDescu
         ' The cap at 100 applies only to pDescuento. The rounded exempt and taxed amounts below
-        ' use LDescu as entered.
+        ' use the capped pDescuento.
         If pDescuento > 100 Then pDescuento = 100
 
 
@@ -159,7 +159,7 @@ Partial Public Class Debitos2
         If ((TxtMoneda6.Text = 0 And LDescu <> 100) Or porcentajeIva = 0) Then
             ' The unit discount is rounded before multiplying. For example, 3 units at 10.00 with
             ' 15% and 2 decimals give 3 × (10.00 − 1.50) = 25.50.
-            Exenta = System.Math.Round((Cantidad * (Preciov - System.Math.Round((Preciov * LDescu / 100), canDecimales))), canDecimales)
+            Exenta = System.Math.Round((Cantidad * (Preciov - System.Math.Round((Preciov * pDescuento / 100), canDecimales))), canDecimales)
             Gravada = 0
             Iva = 0
             ' Preciovneto is still zero at this point, so the net price is always the price minus
@@ -169,7 +169,7 @@ Partial Public Class Debitos2
             End If
         Else
             Exenta = 0
-            Gravada = System.Math.Round((Cantidad * (Preciov - System.Math.Round((Preciov * LDescu / 100), canDecimales))), canDecimales)
+            Gravada = System.Math.Round((Cantidad * (Preciov - System.Math.Round((Preciov * pDescuento / 100), canDecimales))), canDecimales)
 
             If Preciovneto = 0 Then
                 Preciovneto = (Preciov - (DescuentoUnitario))
