@@ -244,6 +244,7 @@ Partial Public Class Debitos2
         ' other amount field keeps whatever decimal setting it already had.
         TxtMoneda52.TxtMonedaDecimales = CANDECIMALESIMPORTE
 
+        RemoveHandler KeyDown, AddressOf Opciones
         AddHandler KeyDown, AddressOf Opciones
     End Sub
 
