@@ -837,7 +837,7 @@ Partial Public Class Debitos2
     Private Sub _KeyDownGrano(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtMoneda165.KeyDown, TxtMoneda166.KeyDown, TxtMoneda167.KeyDown, TxtMoneda168.KeyDown, TxtMoneda169.KeyDown, TxtMoneda170.KeyDown, TxtMoneda171.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TxtMoneda50.Focus()
+                TxtMoneda41.Focus()
             Case Keys.Down
                 TxtMoneda154.Focus()
         End Select
