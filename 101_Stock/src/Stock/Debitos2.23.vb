@@ -3,7 +3,7 @@ Partial Public Class Debitos2
     Inherits System.Windows.Forms.Form
 
     Private Sub dgMaquinas_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgMaquinas.Validated
-        For Filas As Long = 0 To dgMaquinas.VisibleRowCount - 1
+        For Filas As Long = 0 To If(dgMaquinas.DataSource Is Nothing, 0, dgMaquinas.BindingContext(dgMaquinas.DataSource, dgMaquinas.DataMember).Count) - 1
             ' Two lookups: the machine number in column 0 gives the machine type, and the type
             ' gives the product code. tipoCafe holds the type first, then the product.
             tipoCafe = funcion.Descripcion_Tabla("TIPOMAQUINA", "MAQUINA", "NUMMAQUINA", dgMaquinas.Item(Filas, 0), EmpCodigo)
