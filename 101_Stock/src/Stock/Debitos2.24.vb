@@ -44,7 +44,7 @@ Partial Public Class Debitos2
         ' subtractions below and the Val calls in the totals never see an empty string.
         For fila2 = 0 To dgMaquina.RowCount - 1
             For cantidad2 = 0 To dgMaquina.ColumnCount - 1
-                If (dgMaquina.Item(cantidad2, fila2).Value.ToString = "") Then
+                If (Convert.ToString(dgMaquina.Item(cantidad2, fila2).Value) = "") Then
                     dgMaquina.Item(cantidad2, fila2).Value = 0
                 End If
             Next
