@@ -185,6 +185,7 @@ Partial Public Class Debitos2
             For rw = 0 To detVentas.Rows.Count - 1
                 If detVentas.Rows(rw)(10) = Cod Then
                     detVentas.Rows.RemoveAt(rw)
+                    Y = 0
                     For i = 0 To detVentas.Rows.Count - 1 'CORRIGE EL NUMERO DE LINEA UNA VEZ QUE BORRO UNA ABAJO
                         Y = Y + 1
                         detVentas.Rows(i)(0) = Y
@@ -196,9 +197,9 @@ Partial Public Class Debitos2
         End If
 
         ' The price arrives in local format and leaves with the thousands dots removed and the
-        ' decimal comma turned into a dot: "1.234,50" becomes "1234.50".
+        ' decimal comma turned into the current culture's decimal separator.
         Precio = Precio.Replace(".", "")
-        Precio = Precio.Replace(",", ".")
+        Precio = Precio.Replace(",", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
         MakeDataSet_Debitos(Cod, cantidad, _Ultimo, _Promedio, Precio, iva)
         MakeDataStyle()
         dgDetalle.DataSource = myDataSet.tables("detVentas")
@@ -235,7 +236,7 @@ Partial Public Class Debitos2
         Costopromedio = _PromedioC
         Dim Iva_10 As Decimal = 10
         Dim Coeficiente_iva_10 As Decimal = 1.1
-        Dim iva_5 As Decimal = 10
+        Dim iva_5 As Decimal = 5
 
         Dim Coeficiente_iva_5 As Decimal = 1.05
         Dim porcspiva As Decimal
@@ -245,11 +246,13 @@ Partial Public Class Debitos2
         Dim totoper As Decimal = 0
         Dim cantDeci As Decimal = 0
         Dim porDesc As Decimal = 0
-        ' The coeficiva argument is always overwritten here, so the caller's value never reaches
-        ' the calculation. With Principal.CALCIVA = 1 the choice rests on TxtMoneda6, which this
+        ' A zero coeficiva argument marks an exempt line and is kept; any other value is
+        ' overwritten here. With Principal.CALCIVA = 1 the choice rests on TxtMoneda6, which this
         ' method rewrites below with the line's Gravada, so the test sees whatever that box held
         ' before this call.
-        If Principal.CALCIVA = 1 Then
+        If coeficiva = 0 Then
+            porciva = 0
+        ElseIf Principal.CALCIVA = 1 Then
 
             If TxtMoneda6.Text = 0 Then
                 coeficiva = Coeficiente_iva_10
