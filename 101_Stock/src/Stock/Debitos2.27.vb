@@ -64,9 +64,9 @@ Partial Public Class Debitos2 : Inherits System.Windows.Forms.Form
 
         ' Only the five dose-based counters go into each total. The locals start empty on every
         ' call, so each call replaces the totals instead of adding to them.
-        grNescafe = (Val(nes1) + Val(nes2) + Val(nes3) + Val(nes4) + Val(nes5))
-        grBelen = (Val(bel1) + Val(bel2) + Val(bel3) + Val(bel4) + Val(bel5))
-        grGrano = (Val(oro1) + Val(oro2) + Val(oro3) + Val(oro4) + Val(oro5))
+        grNescafe = (CDbl(nes1) + CDbl(nes2) + CDbl(nes3) + CDbl(nes4) + CDbl(nes5))
+        grBelen = (CDbl(bel1) + CDbl(bel2) + CDbl(bel3) + CDbl(bel4) + CDbl(bel5))
+        grGrano = (CDbl(oro1) + CDbl(oro2) + CDbl(oro3) + CDbl(oro4) + CDbl(oro5))
     End Sub
 End Class
 End Namespace
