@@ -210,10 +210,10 @@ Partial Public Class Debitos2
 
         ' These quantity boxes only lose their dots. Any comma stays in place, so Val stops there
         ' and "2,5" counts as 2.
-        _Total += Val(TxtMoneda62.Text.Replace(".", "")) * Val(TxtMoneda146.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda66.Text.Replace(".", "")) * Val(TxtMoneda147.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda67.Text.Replace(".", "")) * Val(TxtMoneda148.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda68.Text.Replace(".", "")) * Val(TxtMoneda149.Text.Replace(".", "").Replace(",", ".")) 'Agregado 04.07.16
+        _Total += Val(TxtMoneda62.Text.Replace(".", "")) * Val(TxtMoneda147.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda66.Text.Replace(".", "")) * Val(TxtMoneda149.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda67.Text.Replace(".", "")) * Val(TxtMoneda146.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda68.Text.Replace(".", "")) * Val(TxtMoneda148.Text.Replace(".", "").Replace(",", ".")) 'Agregado 04.07.16
         _Total += Val(TxtMoneda69.Text.Replace(".", "")) * Val(TxtMoneda150.Text.Replace(".", "").Replace(",", "."))
         _Total += Val(TxtMoneda151.Text.Replace(".", "")) * Val(TxtMoneda152.Text.Replace(".", "").Replace(",", "."))
         _Total += Val(cCafeNAg) * Val(TxtMoneda155.Text.Replace(".", "").Replace(",", "."))
