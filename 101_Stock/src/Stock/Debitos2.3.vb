@@ -61,7 +61,7 @@ Partial Public Class Debitos2
 
             ' Example with canDecimales = 0: quantity 3, gross 200 and 10% give 3 * (200 - 20) =
             ' 540.
-            mExenta = System.Math.Round(cantidad * (mPrecioBruto - System.Math.Round((mPrecioBruto * DescLinea) / 100, canDecimales)), canDecimales)
+            mExenta = System.Math.Round(cantidad * (mPrecioBruto - System.Math.Round((mPrecioBruto * PorcenDesc) / 100, canDecimales)), canDecimales)
             mGravada = 0
             mIva = 0
 
@@ -73,7 +73,7 @@ Partial Public Class Debitos2
         Else
 
             mExenta = 0
-            mGravada = System.Math.Round(cantidad * (mPrecioBruto - System.Math.Round((mPrecioBruto * DescLinea) / 100, canDecimales)), canDecimales)
+            mGravada = System.Math.Round(cantidad * (mPrecioBruto - System.Math.Round((mPrecioBruto * PorcenDesc) / 100, canDecimales)), canDecimales)
 
             If mPrecioNeto = 0 Then
                 mPrecioNeto = mPrecioBruto - MontoDesc
@@ -160,11 +160,11 @@ Partial Public Class Debitos2
         cantidad = CStr(cantidad).Replace(".", ",")
         mPrecioBruto = CStr(mPrecioBruto).Replace(".", ",")
 
-        posIva = CStr(CStr(mPrecioBruto).IndexOf(","))
+        posIva = CStr((CStr(mPrecioBruto) & ",").IndexOf(","))
 
         mPrecioBruto = CStr(mPrecioBruto).Substring(0, posIva)
 
-        posIva2 = CStr(CStr(cantidad).IndexOf(","))
+        posIva2 = CStr((CStr(cantidad) & ",").IndexOf(","))
 
         cantidad = CStr(cantidad).Substring(0, posIva2)
 
