@@ -225,10 +225,10 @@ Partial Public Class Debitos2
 
         ' Counts in these boxes only have their dots removed. "1.250" becomes 1250, but any digits
         ' after a comma are dropped, because Val stops at the comma.
-        _Total += Val(Me.TxtMoneda62.Text.Replace(".", "")) * Val(Me.TxtMoneda146.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(Me.TxtMoneda66.Text.Replace(".", "")) * Val(Me.TxtMoneda147.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(Me.TxtMoneda67.Text.Replace(".", "")) * Val(Me.TxtMoneda148.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(Me.TxtMoneda68.Text.Replace(".", "")) * Val(Me.TxtMoneda149.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(Me.TxtMoneda62.Text.Replace(".", "")) * Val(Me.TxtMoneda147.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(Me.TxtMoneda66.Text.Replace(".", "")) * Val(Me.TxtMoneda149.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(Me.TxtMoneda67.Text.Replace(".", "")) * Val(Me.TxtMoneda146.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(Me.TxtMoneda68.Text.Replace(".", "")) * Val(Me.TxtMoneda148.Text.Replace(".", "").Replace(",", "."))
         _Total += Val(Me.TxtMoneda69.Text.Replace(".", "")) * Val(Me.TxtMoneda150.Text.Replace(".", "").Replace(",", "."))
         _Total += Val(Me.TxtMoneda151.Text.Replace(".", "")) * Val(Me.TxtMoneda152.Text.Replace(".", "").Replace(",", "."))
 
