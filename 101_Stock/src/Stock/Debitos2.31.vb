@@ -590,7 +590,7 @@ Partial Public Class Debitos2
                     ' When leaving the 2–5 group, if all seven listed cells of the row are 0,
                     ' focus goes back to column 1 instead of on to 6. A row like that never
                     ' reaches the later groups by Enter.
-                    If dgMaquina.Rows(IIII).Cells(7).Value = 0 And dgMaquina.Rows(IIII).Cells(10).Value = 0 And dgMaquina.Rows(IIII).Cells(13).Value = 0 And dgMaquina.Rows(IIII).Cells(15).Value = 0 And dgMaquina.Rows(IIII).Cells(19).Value = 0 And dgMaquina.Rows(IIII).Cells(22).Value = 0 And dgMaquina.Rows(IIII).Cells(25).Value = 0 Then
+                    If dgMaquina.Rows(IIII).Cells(7).Value = 0 And dgMaquina.Rows(IIII).Cells(10).Value = 0 And dgMaquina.Rows(IIII).Cells(13).Value = 0 And dgMaquina.Rows(IIII).Cells(16).Value = 0 And dgMaquina.Rows(IIII).Cells(19).Value = 0 And dgMaquina.Rows(IIII).Cells(22).Value = 0 And dgMaquina.Rows(IIII).Cells(25).Value = 0 Then
                         Celda = dgMaquina.Rows(IIII).Cells(1)
                     Else
                         Celda = dgMaquina.Rows(IIII).Cells(6)
