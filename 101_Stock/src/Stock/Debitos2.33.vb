@@ -44,7 +44,7 @@ Partial Public Class Debitos2
     Private Sub TxtWhatsapp_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtWhatsapp.KeyPress
         Dim NumAsc As Short
         NumAsc = Asc(e.KeyChar)
-        If (Not NumAsc = 8 And TextBox39.Text.Length = 1) Then e.Handled = True
+        If (Not NumAsc = 8 And TxtWhatsapp.Text.Length = 1) Then e.Handled = True
         ' Enter goes to TextBox36 when TxtWhatsapp holds "W" or TextBox35 holds "S", and to
         ' TextBox38 otherwise.
         If NumAsc = 13 Then
@@ -301,7 +301,7 @@ Partial Public Class Debitos2
 
         ' Worked numbers for type "10": a price of 110000 gives 110000 / 1.1 = 100000 taxable, and
         ' 100000 / 10 = 10000 VAT. Both values are rounded to whole units.
-        Dim totalIva As Double = Math.Round(totalPrecioCalculadoIva / 10, 0)
+        Dim totalIva As Double = Math.Round(If(tipoIva = "5", totalPrecioCalculadoIva / 20, If(tipoIva = "10", totalPrecioCalculadoIva / 10, 0.0)), 0)
 
         'Tengo que mostrar la Liquidación del Iva, y el precioTotal sin iva
         Me.TxtMoneda206.Text = totalIva.ToString
