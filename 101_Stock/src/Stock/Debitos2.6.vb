@@ -43,7 +43,6 @@ Partial Public Class Debitos2
                 cantidad = CType(TxtMoneda12.Text, Decimal)
                 totalventa = totalsaldo + totalcheques + (cantidad * precio)
                 If totalventa > LimiteCredito Then
-                    sw = 2
                     autorizalimi = sentFuncion.Validar_Tabla("AUTORIZALIMITE", "AUTORIZACION", "IP", IpMaquina, EmpCodigo & " AND CODSUCURSAL = " & SucCodigo & " AND CODCLIENTE = " & TextBox2.Tag & " AND TOTALFACTURA = " & TxtMoneda12.TxtMonedaBase & " ")
                     If autorizalimi = 0 Then
                         TextBox1.Text = sentautorizacion.Solicitud(IpMaquina, EmpCodigo, SucCodigo, CType(TextBox2.Tag, Long), UsuCodigo, TxtMoneda12.TxtMonedaBase, False, True, False)
