@@ -268,10 +268,10 @@ Partial Public Class Debitos2
             RadioButton9.Checked = True
 
         End If
-        TextBox47.DataBindings.Add(New Binding("Text", dsMoverVentas, "TOTALEXENTA"))
-        TextBox48.DataBindings.Add(New Binding("Text", dsMoverVentas, "TOTALGRAVADA"))
+        TextBox47.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.TOTALEXENTA"))
+        TextBox48.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.TOTALGRAVADA"))
 
-        TextBox49.DataBindings.Add(New Binding("Text", dsMoverVentas, "TOTALIVA"))
+        TextBox49.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.TOTALIVA"))
         ' These are read while the bindings are still active, so they hold this document's totals.
         Dim Exenta As String = TxtMoneda7.Text
         Dim gravada As String = TxtMoneda8.Text
