@@ -168,7 +168,7 @@ Partial Public Class DebitosClientes
         End If
         ' The installment total must equal the document total exactly, e.g. 1000.00 against 999.99
         ' is rejected.
-        If CDec(Me.TxtMoneda14.Text) <> CDec(Me.TxtMoneda7.Text) Then
+        If Me.TxtMoneda14.Text.Trim = "" OrElse CDec(Me.TxtMoneda14.Text) <> CDec(Me.TxtMoneda7.Text) Then
             Me.Mensaje("El importe total de Cobro  debe coincidir con el importe total del Comprobante")
             Me.CargarFormaPago = 3
             Me.NumericUpDown1.Focus()
@@ -196,7 +196,7 @@ Partial Public Class DebitosClientes
         'Ahora se mueve los datos modificados para
         'verificar que tal quedaron los datos       
         CargarDatos = True
-        If Me.cmdGrabar.Text = "&Grabar Mod." Then
+        If Me.cmdGrabar.Text = "&GrabarMod." Then
             Me.cmdGrabar.Text = "&Grabar"
         Else
             ' With Tag = 1 the form closes right after saving instead of returning to browsing.
