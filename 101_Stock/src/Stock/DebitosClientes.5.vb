@@ -241,6 +241,7 @@ Partial Public Class DebitosClientes
                 If IsDate(TextBox22.Text) = False Then
                     Mensaje("No ha ingresado una fecha correcta")
                     TextBox22.Focus()
+                    Exit Sub
                 End If
                 GeneraCuotas()
             End If
@@ -319,7 +320,7 @@ Partial Public Class DebitosClientes
     Private Sub NumericUpDown1_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown1.GotFocus
         If IsDate(TextBox22.Text) = False Then
             ' An empty TextBox7 leaves TextBox22 unchanged.
-            If TextBox7.Text.Length = 0 Then Exit Sub
+            If TextBox7.Text.Length = 0 OrElse IsDate(TextBox7.Text) = False Then Exit Sub
             TextBox22.Text = CDate(TextBox7.Text).AddMonths(1)
         End If
     End Sub
