@@ -311,9 +311,9 @@ Partial Public Class DebitosMod
             RadioButton10.Checked = False
             RadioButton9.Checked = True
         End If
-        TextBox47.DataBindings.Add(New Binding("Text", dsMoverVentas, "TOTALEXENTA"))
-        TextBox48.DataBindings.Add(New Binding("Text", dsMoverVentas, "TOTALGRAVADA"))
-        TextBox49.DataBindings.Add(New Binding("Text", dsMoverVentas, "TOTALIVA"))
+        TextBox47.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.TOTALEXENTA"))
+        TextBox48.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.TOTALGRAVADA"))
+        TextBox49.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.TOTALIVA"))
         Dim ex As String
         Dim gra As String
         Dim iv As String
