@@ -265,6 +265,16 @@ Partial Public Class DebitosMod
                     TextBox2.Text = ""
 
                     Label19.Text = ""
+                    Label31.Text = ""
+                    Label56.Text = ""
+                    Label57.Text = ""
+                    TextBox17.Text = ""
+                    TextBox27.Tag = 0
+                    TextBox27.Text = ""
+                    Label54.Text = ""
+                    GroupBox14.Tag = "0"
+                    RadioButton10.Checked = False
+                    RadioButton9.Checked = True
                 Else
                     TextBox2.Tag = Campo_clave_tablas
                     TextBox2.Text = sentFuncion.Descripcion_Tabla("NUMCLIENTE", "CLIENTES", "CODCLIENTE", Campo_clave_tablas, EmpCodigo)
@@ -422,7 +432,7 @@ Partial Public Class DebitosMod
     Private Sub TextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
         Dim tecla As Short
         ' Only characters in cadena pass the filter below. '*' is also checked after the filter.
-        Dim cadena = vbCr + "" + vbBack + "*"
+        Dim cadena = "0123456789" + vbCr + "" + vbBack + "*"
         tecla = Asc(e.KeyChar)
 
         If InStr(cadena, Chr(tecla)) = 0 Then
