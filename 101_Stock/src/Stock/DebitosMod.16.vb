@@ -518,7 +518,7 @@ Partial Public Class DebitosMod
         End If
         If IsDate(TextBox22.Text) Then
             ' The first due date may not be earlier than the document date in TextBox5.
-            If CDate(TextBox22.Text) < CDate(TextBox5.Text) Then
+            If IsDate(TextBox5.Text) AndAlso CDate(TextBox22.Text) < CDate(TextBox5.Text) Then
                 Mensaje("Esta fecha no puede ser menor que la fecha del comprobante")
                 TextBox22.Focus()
             End If
