@@ -684,6 +684,7 @@ Partial Public Class DebitosMod
         For i = 1 To detVentas.Rows.Count
             sumaPorcentaje = sumaPorcentaje + detVentas.Rows(i - 1)("Porcencomi")
         Next
+        If detVentas.Rows.Count > 0 Then promediocomision = sumaPorcentaje / detVentas.Rows.Count
     End Sub
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim rango As New RangoExtractoCuentaParaClientes
