@@ -333,6 +333,8 @@ Partial Public Class DebitosMod
         objreport.PrintOptions.PrinterName = nomImpresora
         ' One copy, not collated; start and end page 0 print all pages.
         objreport.PrintToPrinter(1, False, 0, 0)
+        objreport.Close()
+        objreport.Dispose()
 
 
     End Sub
@@ -377,6 +379,8 @@ Partial Public Class DebitosMod
 
         objreport.PrintOptions.PrinterName = nomImpresora
         objreport.PrintToPrinter(0, False, 0, 0)
+        objreport.Close()
+        objreport.Dispose()
 
 
     End Sub
