@@ -335,6 +335,8 @@ Partial Public Class DebitosMod
             ' Only Lin is set on the new dtMaquina row; its other columns stay DBNull.
             Lr.Item("Lin") = val
             dtMaquina.Rows.Add(Lr)
+            dtMaq.Rows.Add(dtMaq.NewRow())
+            val = dtMaq.Rows.Count
             'LUEGO AGREGAR DATOS
             dtMaq.Rows(val - 1).Item("Nro") = (dgMaquina.Item(0, val2).Value)
             dtMaq.Rows(val - 1).Item("Cod") = (dgMaquina.Item(1, val2).Value)
