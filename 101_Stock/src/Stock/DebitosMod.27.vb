@@ -71,7 +71,7 @@ Partial Public Class DebitosMod
 
     Private Sub TextBox35_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TextBox35.KeyPress
         Dim tecla As Short = Asc(e.KeyChar)
-        If tecla <> 8 And TextBox39.Text.Length = 1 Then e.Handled = True
+        If tecla <> 8 And TextBox35.Text.Length = 1 Then e.Handled = True
         ' Enter compares against an exact "S". A match jumps to the first time pair, and anything
         ' else goes to TxtWhatsapp.
         If tecla = 13 Then If TextBox35.Text = "S" Then TextBox36.Focus() Else TxtWhatsapp.Focus()
@@ -80,7 +80,7 @@ Partial Public Class DebitosMod
     End Sub
     Private Sub TxtWhatsapp_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TxtWhatsapp.KeyPress
         Dim tecla As Short = Asc(e.KeyChar)
-        If tecla <> 8 And TextBox39.Text.Length = 1 Then e.Handled = True
+        If tecla <> 8 And TxtWhatsapp.Text.Length = 1 Then e.Handled = True
         ' "W" here or "S" in TextBox35 leads to the first time pair at TextBox36. Otherwise Enter
         ' skips to the second pair at TextBox38.
         If tecla = 13 Then If TxtWhatsapp.Text = "W" Or TextBox35.Text = "S" Then TextBox36.Focus() Else TextBox38.Focus()
