@@ -224,9 +224,9 @@ Partial Public Class DebitosMod
     ''' </summary>
     Public Sub GramosCafe()
         Dim nescafe As String, belen As String, grano As String, sintaza As String, sinSaborN As String
-        Dim nescafeNat As String, nescafeBico As String, nescafeGour As String, belenNat As String, belenBico As String, belenGour As String
-        Dim granoNat As String, granoBico As String, granoGour As String, defectoNat As String, defectoBico As String, defectoGour As String
-        Dim nesCafeLeche As String, nesCafeChoco As String, nesCafeCoco As String, belenLeche As String, belenChoco As String, belenCoco As String, granoLeche As String, granoChoco As String, granoCoco As String
+        Dim nescafeNat As Double, nescafeBico As Double, nescafeGour As Double, belenNat As Double, belenBico As Double, belenGour As Double
+        Dim granoNat As Double, granoBico As Double, granoGour As Double, defectoNat As Double, defectoBico As Double, defectoGour As Double
+        Dim nesCafeLeche As Double, nesCafeChoco As Double, nesCafeCoco As Double, belenLeche As Double, belenChoco As Double, belenCoco As Double, granoLeche As Double, granoChoco As Double, granoCoco As Double
         Dim Producto As String
         For i = 0 To dtMaq.Rows.Count - 1
             ' Two chained lookups. Column 0 gives the machine's type, and that type gives its
