@@ -875,7 +875,7 @@ Partial Public Class DebitosMod
 
         If TextBox42.Text = "" OrElse TextBox42.Text = 0 Then
             Mensaje("Ingrese el Estado")
-            TxtMoneda42.Focus()
+            TextBox42.Focus()
             Exit Sub
         End If
 
