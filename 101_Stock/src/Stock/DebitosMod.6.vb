@@ -49,8 +49,7 @@ Partial Public Class DebitosMod
 
         PorcentajeSalida = DescuentoLinea
 
-        ' The capped value feeds Descuento, Descuentos and PorDesc. The amount columns use
-        ' DescuentoLinea as typed.
+        ' The capped value feeds Descuento, Descuentos, PorDesc, Exenta and Gravada.
         If PorcentajeSalida > 100 Then
             PorcentajeSalida = 100
         End If
@@ -67,7 +66,7 @@ Partial Public Class DebitosMod
         ' below never runs with a zero divisor.
         If Me.TxtMoneda6.Text = 0 And DescuentoLinea <> 100 Or PorcentajeCentral = 0 Then
 
-            Exenta = Math.Round(Cantidad * (Monto - (Math.Round(((Monto * DescuentoLinea) / 100), canDecimales))), canDecimales)
+            Exenta = Math.Round(Cantidad * (Monto - (Math.Round(((Monto * PorcentajeSalida) / 100), canDecimales))), canDecimales)
             'no se calcula ni el iva
             Gra = 0
             Iva = 0
@@ -80,7 +79,7 @@ Partial Public Class DebitosMod
             ' Example: Cantidad 3, Monto 1000, discount 10 gives 3 * (1000 - 100) = 2700. With
             ' PorcentajeCentral 1.1 and PorIva 10, the net price is 900 / 1.1 = 818.18 and Iva is
             ' 3 * 818.18 * 10 / 100 = 245.45.
-            Gra = Math.Round(Cantidad * (Monto - (Math.Round(((Monto * DescuentoLinea) / 100), canDecimales))), canDecimales)
+            Gra = Math.Round(Cantidad * (Monto - (Math.Round(((Monto * PorcentajeSalida) / 100), canDecimales))), canDecimales)
             If PrecioVentaNeto = 0 Then
                 PrecioVentaNeto = Monto - Descuento
             End If
