@@ -107,9 +107,8 @@ Partial Public Class DebitosMod
                     Exit Sub
                 Else
                     Call MakeTotalesCobranza2()
-                    ' Only an installment total below the document total stops the save. A higher
-                    ' total passes.
-                    If CDec(TxtMoneda14.Text) < CDec(TxtMoneda12.Text) Then
+                    ' An installment total that differs from the document total stops the save.
+                    If CDec(TxtMoneda14.Text) <> CDec(TxtMoneda12.Text) Then
                         Call Mensaje("El importe total del Crédito debe coincidir con el importe total del Comprobante")
                         CargarFormaPago = 3
                         RadioButton2.Focus()
