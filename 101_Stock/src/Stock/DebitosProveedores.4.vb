@@ -543,7 +543,7 @@ Partial Public Class DebitosProveedores
         TxtMoneda13.TxtMonedaDecimales = candecimales
         TxtMoneda14.TxtMonedaDecimales = candecimales
         TxtMoneda16.TxtMonedaDecimales = 0
-        TxtMoneda25.TxtMonedaBase = candecimales
+        TxtMoneda25.TxtMonedaDecimales = candecimales
 
     End Sub
 
