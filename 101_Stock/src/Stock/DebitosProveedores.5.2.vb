@@ -132,6 +132,7 @@ Partial Public Class DebitosProveedores
         If validadorComprobante > 0 Then
             Mensaje("Comprobante de Compras ya Existe", WinPopup1)
             TextBox6.Focus()
+            If Me.cmdGrabar.Text = "&Grabar" Then Exit Sub
         End If
         ' The button caption selects the mode and is compared as exact text: "&Grabar" inserts a
         ' new voucher, "&GrabarMod." only offers to print.
@@ -159,6 +160,7 @@ Partial Public Class DebitosProveedores
             Else
                 Mensaje("Comprobante no Impreso...", WinPopup1)
             End If
+            frr.Dispose()
         End If
         If Me.cmdGrabar.Text = "&GrabarMod." Then
             Dim frr As New frmMensaje
@@ -169,6 +171,7 @@ Partial Public Class DebitosProveedores
             Else
                 Mensaje("Comprobante guardado Correctamente", WinPopup1)
             End If
+            frr.Dispose()
         End If
         HabilitarBotones()
         Me.cmdNuevo.Focus()
@@ -193,7 +196,7 @@ Partial Public Class DebitosProveedores
         limpiar()
         HabilitarBotones()
         CargarDatos = True
-        If Me.cmdGrabar.Text = "&Grabar Mod." Then
+        If Me.cmdGrabar.Text = "&GrabarMod." Then
             Me.cmdGrabar.Text = "&Grabar"
         Else
             VerificarDatos()
