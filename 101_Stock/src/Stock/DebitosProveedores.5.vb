@@ -468,6 +468,7 @@ Partial Public Class DebitosProveedores
                 Else
                     Mensaje("Comprobante no Impreso...")
                 End If
+                fMensaje.Dispose()
             End If
 
             ' The Else of this check runs after an insert, or when neither caption matched, and
@@ -481,6 +482,7 @@ Partial Public Class DebitosProveedores
                               TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TxtMoneda6.TxtMonedaBase, TxtMoneda9.TxtMonedaBase, TxtMoneda8.TxtMonedaBase, _
                               TxtMoneda7.TxtMonedaBase, TxtMoneda3.TxtMonedaBase, TextBox5.Text, detcobranza, TextBox1.Tag, TextBox11.Text, mIVA, Label21.Text) = False Then
                     Mensaje("El registro no se ha modificado, vuelva a intentarlo")
+                    Exit Sub
                 Else
 
                     Mensaje("Registro modificado correctamente")
@@ -495,6 +497,7 @@ Partial Public Class DebitosProveedores
                 Else
                     Mensaje("Comprobante guardado Correctamente")
                 End If
+                fMensaje.Dispose()
             Else
                 If Me.Tag = 1 Then
                     Close()
@@ -520,7 +523,7 @@ Partial Public Class DebitosProveedores
 
         CargarDatos = True
 
-        If Me.cmdGrabar.Text = "&Grabar Mod." Then
+        If Me.cmdGrabar.Text = "&GrabarMod." Then
             Me.cmdGrabar.Text = "&Grabar"
         Else
             ' Tag = 2 leaves New and Search disabled and reloads with the external purchases
