@@ -328,6 +328,7 @@ Partial Public Class DebitosProveedores
         TxtMoneda3.TextoSQL(TxtMoneda3.Text)
         TxtMoneda8.TextoSQL(TxtMoneda8.Text)
         TxtMoneda9.TextoSQL(TxtMoneda9.Text)
+        TxtMoneda29.TextoSQL(TxtMoneda29.Text)
 
         MonedaCotizacion()
 
