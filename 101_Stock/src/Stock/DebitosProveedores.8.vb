@@ -212,6 +212,7 @@ Partial Public Class DebitosProveedores
         MakeDataStyleCobranza()
         DgCuotas.DataSource = myDataSet2.tables("detcobranza") 'cargo la grilla con el set de datos
         MakeTotalesCobranza()
+        Return True
     End Function
 
     Private Function GeneraCuotas()
@@ -442,7 +443,7 @@ Partial Public Class DebitosProveedores
     Private Sub TextBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox2.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox2.Focus()
+                TextBox17.Focus()
             Case Keys.Down
                 TextBox3.Focus()
         End Select
@@ -611,9 +612,10 @@ Partial Public Class DebitosProveedores
         ' marker changes, so the second check matches in the same call. The entry fields are then
         ' cleared and focus returns to the instalment number.
         If textfocus2.Text = "linea" Then
-            Me.agregarNuevaCuota()
-            textfocus2.Text = "agregarcuotas()"
-            textfocus2.Focus()
+            If Me.agregarNuevaCuota() Then
+                textfocus2.Text = "agregarcuotas()"
+                textfocus2.Focus()
+            End If
         End If
 
         If textfocus2.Text = "agregarcuotas()" Then
@@ -687,7 +689,7 @@ Partial Public Class DebitosProveedores
             TxtMoneda6.Focus()
             Exit Sub
         End If
-        If TextBox22.Text.Length > 0 Then
+        If TextBox22.Text.Length > 0 AndAlso IsDate(TextBox22.Text) Then
             If Me.cmdGrabar.Enabled = True Then
                 GeneraCuotas()
             End If
