@@ -110,6 +110,7 @@ Partial Public Class DebitosProveedores
                 If Not IsDate(TextBox22.Text) Then
                     Mensaje("No ha ingresado una fecha correcta", WinPopup1)
                     TextBox22.Focus()
+                    Exit Sub
                 End If
                 If cmdGrabar.Enabled Then
                     GeneraCuotas()
