@@ -65,6 +65,8 @@ Partial Public Class Debitos_FacturacionElectronica
                 GroupBox14.Tag = (Descripcion_Tabla("ISNULL(CLIENTEEXENTO,0)", "CLIENTES", "CODCLIENTE", txtCliente.Tag, EmpCodigo))
                 If Validar_Tabla("WHATSAPP", "CLIENTES", "CODCLIENTE", txtCliente.Tag, EmpCodigo) = 1 Then
                     TxtWhatsapp.Text = "W"
+                Else
+                    TxtWhatsapp.Text = ""
                 End If
 
                 If GroupBox14.Tag = "1" Then
@@ -140,6 +142,11 @@ Partial Public Class Debitos_FacturacionElectronica
         If cmdGrabar.Enabled Then
             If cmdGrabar.Text = "&Grabar" Then
                 If TextBox4.Text.Length > 0 Then
+                    If TextBox4.Text.Length < 8 Then
+                        Mensaje("El Número del Comprobante está incompleto")
+                        TextBox4.Focus()
+                        Exit Sub
+                    End If
                     Dim numeroComprobante As String = TextBox4.Text.Substring(8, TextBox4.TextLength - 8)
                     If TextBox4.Text.Substring(3, 1) = "-" And TextBox4.Text.Substring(7, 1) = "-" Then
                         TextBox4.Text = TextBox4.Text.Substring(0, 8) + numeroComprobante.PadLeft(7, "0")
