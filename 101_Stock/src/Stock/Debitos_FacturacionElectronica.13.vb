@@ -44,6 +44,7 @@ Partial Public Class Debitos_FacturacionElectronica
         Try
             Dim davPrioridad As New DataSet
             TextBox14.DataBindings.Clear()
+            TextBox14.Tag = 0
             davPrioridad = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
             TextBox14.DataBindings.Add(New Binding("tag", davPrioridad, "Table.CODPRIORIDAD"))
         Catch ex As Exception
