@@ -88,6 +88,7 @@ Partial Public Class Debitos_FacturacionElectronica
         Dim oRpt As New impRemision
         Dim rutadsx As String
         Dim oFrm As Remision
+        Try
         rutadsx = oFun.AppPath
         Try
             ' When the program runs from a "bin" folder, the last 4 characters ("\bin") are cut
@@ -113,6 +114,10 @@ Partial Public Class Debitos_FacturacionElectronica
         oRpt.PrintOptions.PrinterName = nomImpresora
         ' One copy, not collated; a page range of 0 to 0 makes Crystal Reports print all pages.
         oRpt.PrintToPrinter(1, False, 0, 0)
+        Finally
+            oRpt.Close()
+            oRpt.Dispose()
+        End Try
     End Sub
     ''' <summary>
     ''' Recreates detRemision on every call and drops any previous contents. Cantidad is kept as
