@@ -25,6 +25,7 @@ Partial Public Class Debitos_FacturacionElectronica
 
         If frmMsg.DialogResult = Windows.Forms.DialogResult.Yes Then
             Dim codigocomprobante As Long
+            nomImpresora = ""
 
             ' Verificar Comprobante 
             codigocomprobante = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", "PED", EmpCodigo)
@@ -43,13 +44,17 @@ Partial Public Class Debitos_FacturacionElectronica
                             'Actualizamos el Numero del Comprobante
                             nomImpresora = dr("impresora")
                         End While
-                    Catch
+                    Catch ex As Exception
+                        nomImpresora = ""
+                        Mensaje(ex.Message)
                     Finally
                         ': cerramos la conexion
                         dr.Close()
                     End Try
 
-                Catch
+                Catch ex As Exception
+                    nomImpresora = ""
+                    Mensaje(ex.Message)
                 End Try
             End If
 
@@ -130,6 +135,9 @@ Partial Public Class Debitos_FacturacionElectronica
         For i = 1 To detVentas.Rows.Count
             acumulacomision = acumulacomision + detVentas.Rows(i - 1).Item("Porcencomi")
         Next i
+        If detVentas.Rows.Count > 0 Then
+            promediocomision = acumulacomision / detVentas.Rows.Count
+        End If
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
