@@ -244,8 +244,9 @@ Partial Public Class Debitos_FacturacionElectronica
         TxtMoneda51.TxtMonedaDecimales = CANDECIMALESIMPORTE
         TxtMoneda52.TxtMonedaDecimales = CANDECIMALESIMPORTE
 
-        ' Each call adds one more subscription to KeyDown. After this method has run n times,
-        ' Opciones runs n times for every key press.
+        ' The previous subscription is dropped before subscribing again, so repeated calls do not
+        ' make Opciones run more than once per key press.
+        RemoveHandler Me.KeyDown, AddressOf Opciones
         AddHandler Me.KeyDown, AddressOf Opciones
 
     End Sub
