@@ -321,11 +321,15 @@ Partial Public Class Debitos_FacturacionElectronica
             Dim Indice_2 As Integer = dtMaquina.Rows.Count + 1
             DRNew = dtMaquina.NewRow()
             DRNew.Item("Lin") = Indice_2
+            For c As Integer = 1 To 26
+                DRNew.Item(c) = dgMaquina.Item(c, Indice).Value
+            Next
             dtMaquina.Rows.Add(DRNew)
+            dtMaq.Rows.Add(dtMaq.NewRow())
+            Indice_2 = dtMaq.Rows.Count
 
-            ' This writes to dtMaq at the index equal to dtMaquina's previous row count, so dtMaq
-            ' must already have that many rows plus one. Indice is only set on a match, so here it
-            ' is still 0 and the values come from the grid's first row.
+            ' This writes to the row just added at the end of dtMaq. Indice is only set on a match,
+            ' so here it is still 0 and the values come from the grid's first row.
             dtMaq.Rows(Indice_2 - 1).Item("Nro") = dgMaquina.Item(0, Indice).Value
             dtMaq.Rows(Indice_2 - 1).Item("Cod") = dgMaquina.Item(1, Indice).Value
             dtMaq.Rows(Indice_2 - 1).Item("ACT") = dgMaquina.Item(2, Indice).Value
