@@ -190,6 +190,7 @@ Partial Public Class Debitos_FacturacionElectronica
         MaqCliente.Label2.Text = Label19.Text
         txtTipoComprobante4.Focus()
         MaqCliente.ShowDialog()
+        MaqCliente.Dispose()
         ' CargarMaq below runs regardless of _ban and sets it back to 1.
         _ban = 0
         txtTipoComprobante4.Focus()
