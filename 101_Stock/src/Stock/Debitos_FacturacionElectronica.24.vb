@@ -13,9 +13,9 @@ Partial Public Class Debitos_FacturacionElectronica
     ''' and ten gram fields.
     ''' </summary>
     Private Sub dgMaquinas_Validated(sender As Object, e As System.EventArgs) Handles dgMaquinas.Validated
-        ' VisibleRowCount counts only the rows on screen, so rows scrolled out of view are not
-        ' added.
-        For i As Long = 0 To dgMaquinas.VisibleRowCount - 1
+        ' The row count comes from the bound data, so rows scrolled out of view are added too. An
+        ' unbound grid adds nothing.
+        For i As Long = 0 To If(dgMaquinas.DataSource Is Nothing, 0, Me.BindingContext(dgMaquinas.DataSource, dgMaquinas.DataMember).Count) - 1
 
             ' Two lookups: machine number to machine type, then machine type to product code. Only
             ' product codes "7", "8" and "9" add anything. Any other code leaves every field
