@@ -215,9 +215,9 @@ Partial Public Class Debitos_FacturacionElectronica
             Next
         Else
             ' Precio arrives with "." as thousands separator and "," as decimal separator;
-            ' "1.234,50" leaves here as "1234.50".
+            ' "1.234,50" leaves here as 1234.5 written in the current culture's format.
             Precio = Precio.Replace(".", "")
-            Precio = Precio.Replace(",", ".")
+            Precio = Decimal.Parse(Precio.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture).ToString()
             MakeDataSet_Debitos(Cod, cantidad, _Ultimo, _Promedio, Precio, coeficiente, 0)
             MakeDataStyle()
             dgDetalle.DataSource = myDataSet.tables("detVentas")
@@ -235,6 +235,7 @@ Partial Public Class Debitos_FacturacionElectronica
             ' it is replaced here with the index of the last row.
             If ultimaLinea = 0 Then ultimaLinea = detVentas.Rows.Count - 1
             Dim _CurCell = New DataGridCell(ultimaLinea, 0)
+            dgDetalle.CurrentCell = _CurCell
         End If
     End Sub
     ''' <summary>
@@ -273,7 +274,9 @@ Partial Public Class Debitos_FacturacionElectronica
         Dim ivani As Decimal = 10
         Dim coef As Decimal = 1.1D
         Dim Porciva As Decimal = 0
-        If If(CALCIVA = 1, If(TxtMoneda6.Text = 0, True, False), True) = True Then
+        If coeficiva = 0 Then
+            Porciva = 0
+        ElseIf If(CALCIVA = 1, If(TxtMoneda6.Text = 0, True, False), True) = True Then
             coeficiva = coef
             Porciva = ivani
         Else
