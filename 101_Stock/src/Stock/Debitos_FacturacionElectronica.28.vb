@@ -88,10 +88,10 @@ Partial Public Class Debitos_FacturacionElectronica
         Next
 
         ' Each family total is the sum of that family's five recipe-based accumulators, read back
-        ' through Val.
-        grNescafe = (vb.Val(Nescafe) + vb.Val(Nescafe120) + vb.Val(Nescafe250) + vb.Val(Nescafe400) + vb.Val(Nescafe500))
-        grBelen = (vb.Val(BelenClassic) + vb.Val(BelenClassic8) + vb.Val(BelenClassic7) + vb.Val(BelenGourmet9) + vb.Val(BelenGourmet500))
-        grGrano = (vb.Val(Granos1) + vb.Val(Granos500) + vb.Val(Granos5) + vb.Val(Granos10) + vb.Val(Granos25))
+        ' through CDbl.
+        grNescafe = (CDbl(Nescafe) + CDbl(Nescafe120) + CDbl(Nescafe250) + CDbl(Nescafe400) + CDbl(Nescafe500))
+        grBelen = (CDbl(BelenClassic) + CDbl(BelenClassic8) + CDbl(BelenClassic7) + CDbl(BelenGourmet9) + CDbl(BelenGourmet500))
+        grGrano = (CDbl(Granos1) + CDbl(Granos500) + CDbl(Granos5) + CDbl(Granos10) + CDbl(Granos25))
 
     End Sub
 
