@@ -186,14 +186,14 @@ Partial Public Class Debitos_FacturacionElectronica
         _Total += Val(cCocidoG) * Val(TxtMoneda144.Text.Replace(".", "").Replace(",", "."))
         _Total += Val(cLecheG) * Val(TxtMoneda142.Text.Replace(".", "").Replace(",", "."))
 
-        ' These quantity boxes only lose their dots, so any comma is left in place. Val stops at
-        ' the comma, which means "12,5" counts as 12.
-        _Total += Val(TxtMoneda62.Text.Replace(".", "")) * Val(TxtMoneda146.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda66.Text.Replace(".", "")) * Val(TxtMoneda147.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda67.Text.Replace(".", "")) * Val(TxtMoneda148.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda68.Text.Replace(".", "")) * Val(TxtMoneda149.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda69.Text.Replace(".", "")) * Val(TxtMoneda150.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda151.Text.Replace(".", "")) * Val(TxtMoneda152.Text.Replace(".", "").Replace(",", "."))
+        ' These quantity boxes lose their dots and have the decimal comma turned into a dot, so
+        ' "12,5" counts as 12.5.
+        _Total += Val(TxtMoneda62.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda146.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda66.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda147.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda67.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda148.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda68.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda149.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda69.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda150.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda151.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda152.Text.Replace(".", "").Replace(",", "."))
 
         ' Each term must use the same price box as its detail line above, or the total will not
         ' match the lines. Products 65 and 66 both use TxtMoneda155 in both places.
@@ -260,7 +260,7 @@ Partial Public Class Debitos_FacturacionElectronica
         Dim _Moras As Double = 0
         If Not dgdetallemora Is Nothing Then
             If dgdetallemora.Rows.Count > 0 Then
-                _Moras0 += TxtMoneda51.TxtMonedaBase
+                _Moras0 += Val(TextBox52.Text)
                 _Moras += TxtMoneda52.TxtMonedaBase
             Else
 
@@ -275,7 +275,7 @@ Partial Public Class Debitos_FacturacionElectronica
         TxtMoneda51.Text = _Total
         TxtMoneda51.TextoSQL(TxtMoneda51.Text)
 
-        ' The late charges captured before the overwrite are added to the base read after
+        ' The late charge of the charge line (TextBox52) is added to the base read after
         ' TextoSQL. For example, a base of 15000 and a _Moras0 of 1200 puts 16200 in the box.
         TxtMoneda51.Text = TxtMoneda51.TxtMonedaBase + _Moras0
         ' The Validated handler is called directly with Nothing for both sender and e, so that
