@@ -548,11 +548,11 @@ Partial Public Class Debitos_FacturacionElectronica
                     Case Is < 2
                         c = dgMaquina.Rows(y).Cells(2)
                     Case Is < 6 And x >= 2
-                        ' When all seven checked cells (7, 10, 13, 15, 19, 22, 25) equal zero,
+                        ' When all seven checked cells (7, 10, 13, 16, 19, 22, 25) equal zero,
                         ' Enter from columns 2-5 returns to column 1 of the same row instead of
                         ' moving on to column 6. And does not short-circuit, so all seven values
                         ' are read every time.
-                        If dgMaquina.Rows(y).Cells(7).Value = 0 And dgMaquina.Rows(y).Cells(10).Value = 0 And dgMaquina.Rows(y).Cells(13).Value = 0 And dgMaquina.Rows(y).Cells(15).Value = 0 And dgMaquina.Rows(y).Cells(19).Value = 0 And dgMaquina.Rows(y).Cells(22).Value = 0 And dgMaquina.Rows(y).Cells(25).Value = 0 Then
+                        If dgMaquina.Rows(y).Cells(7).Value = 0 And dgMaquina.Rows(y).Cells(10).Value = 0 And dgMaquina.Rows(y).Cells(13).Value = 0 And dgMaquina.Rows(y).Cells(16).Value = 0 And dgMaquina.Rows(y).Cells(19).Value = 0 And dgMaquina.Rows(y).Cells(22).Value = 0 And dgMaquina.Rows(y).Cells(25).Value = 0 Then
                             c = dgMaquina.Rows(y).Cells(1)
                         Else
                             c = dgMaquina.Rows(y).Cells(6)
@@ -656,9 +656,14 @@ Partial Public Class Debitos_FacturacionElectronica
     ''' </summary>
     Public Sub Imprimir(ByVal codVenta As Integer, ByVal nomimpresora As String)
         Dim rep As New Reportes.ImpFacturaElectronica2
-        rep.PrintOptions.PrinterName = nomimpresora.Trim
-        rep.SetDataSource(GetImpresion(codVenta, nomimpresora.Trim))
-        rep.PrintToPrinter(1, False, 0, 1)
+        Try
+            rep.PrintOptions.PrinterName = nomimpresora.Trim
+            rep.SetDataSource(GetImpresion(codVenta, nomimpresora.Trim))
+            rep.PrintToPrinter(1, False, 0, 1)
+        Finally
+            rep.Close()
+            rep.Dispose()
+        End Try
 
     End Sub
     Public Function GetImpresion(ByVal codVenta As Integer, ByVal nomimpresora As String) As DataSet
@@ -686,16 +691,18 @@ Partial Public Class Debitos_FacturacionElectronica
             ' Reached only when the uppercased status is exactly APROBADO, so the case of the
             ' stored status does not matter.
             Mensaje("Se esta enviando el correo...")
-            ' If DocumentoAprobado throws, the re-enable below is skipped and the button stays
-            ' disabled.
+            ' The button is re-enabled in the Finally block, even if DocumentoAprobado throws.
             Me.btnEnviar.Enabled = False
+            Try
 
             ' The CDC is read from the same ventasde row as the status.
             Cdc = funcion.Descripcion_Tabla("cdc", "ventasde", "codventa = " & codVenta.ToString & " -------", codVenta.ToString, EmpCodigo)
 
             f = New VentaDE(CShort(EmpCodigo))
             f.DocumentoAprobado(Cdc)
-            Me.btnEnviar.Enabled = True
+            Finally
+                Me.btnEnviar.Enabled = True
+            End Try
 
         Else
             Mensaje("El comprobante aun no esta con un estado APROBADO, intente enviarlo una vez que este aprobado")
