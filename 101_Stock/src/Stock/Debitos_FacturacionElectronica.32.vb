@@ -555,7 +555,7 @@ Partial Public Class Debitos_FacturacionElectronica
         End If
         If Val(TextBox42.Text) = 0 Then
             Mensaje("Ingrese el Estado")
-            TxtMoneda42.Focus()
+            TextBox42.Focus()
             Exit Sub
         End If
 
