@@ -149,7 +149,7 @@ Partial Public Class ComprasRecepcion
                                 HabilitarBotones()
                                 Me.cmdNuevo.Focus()
                                 CargarDatos = True
-                                If Me.cmdGrabar.Text = "&Grabar Mod." Then
+                                If Me.cmdGrabar.Text = "&GrabarMod." Then
                                     Me.cmdGrabar.Text = "&Grabar"
                                 Else
 
