@@ -550,7 +550,7 @@ Partial Public Class ComprasRecepcion
             Case Keys.Up
                 Me.TextBox10.Focus()
             Case Keys.Down
-                Me.TextBox4.Focus()
+                Me.TextBox12.Focus()
         End Select
 
 
