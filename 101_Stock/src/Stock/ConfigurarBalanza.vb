@@ -104,6 +104,7 @@ Partial Public Class ConfigurarBalanza
         Me.ToolTip1.SetToolTip(Me.cmdProcesar, "Procesar los datos")
         Me.ToolTip1.SetToolTip(Me.cmdSalir, "Cancelar la operación actual")
 
+        Me.KeyPreview = True
         AddHandler Me.KeyPress, AddressOf Salir
 
     End Sub
