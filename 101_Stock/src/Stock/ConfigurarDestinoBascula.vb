@@ -93,6 +93,7 @@ Partial Public Class ConfigurarDestinoBascula
         ToolTip1.SetToolTip(Me.cmdProcesar, "Procesar los datos")
         ToolTip1.SetToolTip(Me.cmdSalir, "Cancelar la operación actual")
 
+        Me.KeyPreview = True
         AddHandler Me.KeyPress, AddressOf Salir
     End Sub
 
