@@ -178,6 +178,7 @@ Partial Public Class ConfigurarCuentasProceso
         dtDescripcion = New DataTable("DESCRIPCION")
         Tool1.SetToolTip(cmdProcesar, "Graba los datos introducidos")
         Tool1.SetToolTip(cmdSalir, "Cancela la acción actual")
+        Me.KeyPreview = True
         AddHandler Me.KeyPress, AddressOf Salir
     End Sub
     ''' <summary>
