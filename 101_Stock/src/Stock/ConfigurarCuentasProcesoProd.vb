@@ -154,6 +154,7 @@ Partial Public Class ConfigurarCuentasProcesoProd
         dtDescripcion = New DataTable("DESCRIPCION")
         Tool1.SetToolTip(Me.cmdProcesar, "Graba los datos introducidos")
         Tool1.SetToolTip(Me.cmdSalir, "Cancela la acción actual")
+        Me.KeyPreview = True
         AddHandler Me.KeyPress, AddressOf Salir
     End Sub
 
