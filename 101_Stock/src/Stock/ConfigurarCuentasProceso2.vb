@@ -162,6 +162,7 @@ Partial Public Class ConfigurarCuentasProceso2
         Tool1.SetToolTip(cmdProcesar, "Graba los datos introducidos") 'Creamos un ToolTip
         Tool1.SetToolTip(cmdSalir, "Cancela la acción actual")
 
+        Me.KeyPreview = True
         AddHandler KeyPress, AddressOf Salir
 
     End Sub
