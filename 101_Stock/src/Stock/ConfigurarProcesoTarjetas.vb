@@ -237,6 +237,7 @@ Partial Public Class ConfigurarProcesoTarjetas
         Tool1.SetToolTip(btnAgregarLinea, "Agrega una línea")
         Tool1.SetToolTip(btnEliminarLinea, "Elimina la línea seleccionada")
         ' Esc closes the form from any control whose keys reach the form's KeyPress.
+        Me.KeyPreview = True
         AddHandler Me.KeyPress, AddressOf Me.Salir
     End Sub
 
