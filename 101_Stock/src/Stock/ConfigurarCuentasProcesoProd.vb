@@ -88,12 +88,12 @@ Partial Public Class ConfigurarCuentasProcesoProd
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                If LeerNodos.Attributes.GetNamedItem("key").Value = "MadreColor1" Then
+                If LeerNodos.Attributes.GetNamedItem("key").Value = Me.Name.ToString() & "Color1" Then
                     ' Color.FromName does not fail on an unknown name; it returns a colour whose
                     ' components are all zero.
                     TopLeftColor.Color = Color.FromName(LeerNodos.Attributes.GetNamedItem("value").Value.ToString())
                 End If
-                If LeerNodos.Attributes.GetNamedItem("key").Value = "MadreColor2" Then
+                If LeerNodos.Attributes.GetNamedItem("key").Value = Me.Name.ToString() & "Color2" Then
                     BottomRightColor.Color = Color.FromName(LeerNodos.Attributes.GetNamedItem("value").Value.ToString())
                 End If
             End If
