@@ -477,6 +477,8 @@ Partial Public Class ConfigurarProcesoTarjetas
         ' grid shows what was stored.
         dtDescripcion.Rows.Clear()
         dtDetalle.Rows.Clear()
+        Linea = 0
+        EstadoDetalle = 0
         CargarDatos = True
         Limpiar()
         VerificarDatos()
