@@ -651,6 +651,8 @@ Partial Public Class ConfigurarCuentasProceso2
                 EstadoDetalle = 0
             Else
                 ' When the user declines, the selection is dropped and the row stays.
+                Linea = 0
+                EstadoDetalle = 0
                 dgDetalle.UnSelect(dgDetalle.CurrentRowIndex)
                 TxtConta1.Focus()
             End If
