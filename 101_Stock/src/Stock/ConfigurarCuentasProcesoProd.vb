@@ -695,6 +695,8 @@ Partial Public Class ConfigurarCuentasProcesoProd
                 Next
                 EstadoDetalle = 0
             Else
+                Linea = 0
+                EstadoDetalle = 0
                 dgDetalle.UnSelect(dgDetalle.CurrentRowIndex) ' Hace que la fila quede sin foco
                 TextBox1.Focus()
             End If
