@@ -385,11 +385,10 @@ Partial Public Class ConfigurarCuentasProceso2
         txtFocus.Focus()
     End Sub
     Private Sub txtFocus_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txtFocus.GotFocus
-        ' Setting the text before the first check makes the second check match in the same call,
-        ' so every add attempt, accepted or rejected, is followed by clearing the inputs. The text
-        ' stays "agregarNuevoDetalle()", so any later focus on this box clears the inputs again.
         If txtFocus.Text = "linea" Then
-            txtFocus.Text = "agregarNuevoDetalle()"
+            ' agregarDetalle clears the entry fields itself only when the line is added, so the
+            ' fields are kept when validation rejects the line.
+            txtFocus.Text = "nolimpiar"
             Call agregarDetalle()
             TextBox1.Focus()
         End If
