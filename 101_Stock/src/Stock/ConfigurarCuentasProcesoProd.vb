@@ -374,13 +374,12 @@ Partial Public Class ConfigurarCuentasProcesoProd
 
     Private Sub txtFocus_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFocus.GotFocus
         If txtFocus.Text = "linea" Then
-            txtFocus.Text = "agregarNuevoDetalle()"
+            ' agregarDetalle clears the entry fields itself only when the line is added, so the
+            ' fields are kept when validation rejects the line.
+            txtFocus.Text = "nolimpiar"
             agregarDetalle()
             TextBox1.Focus()
         End If
-        ' This check sees the text set just above, so one pass runs agregarDetalle and then
-        ' agregarNuevoDetalle. The fields are cleared even when agregarDetalle refused the line.
-        ' txtFocus keeps this text afterwards, so any later focus on it clears the fields again.
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
             TextBox1.Focus()
