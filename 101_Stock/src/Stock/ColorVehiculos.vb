@@ -43,10 +43,12 @@ Partial Public Class ColorVehiculos
                     End If
                 End If
                 If config.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    TopLeftColor.Color = Color.FromName(config.Attributes.GetNamedItem("value").Value.ToString)
+                    Color1 = config.Attributes.GetNamedItem("value").Value.ToString
+                    TopLeftColor.Color = Color.FromName(Color1)
                 End If
                 If config.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    BottomRightColor.Color = Color.FromName(config.Attributes.GetNamedItem("value").Value.ToString)
+                    Color2 = config.Attributes.GetNamedItem("value").Value.ToString
+                    BottomRightColor.Color = Color.FromName(Color2)
                 End If
             End If
         Next
