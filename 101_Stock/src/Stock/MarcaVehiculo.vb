@@ -41,10 +41,12 @@ Partial Public Class MarcaVehiculo
                     End If
                 End If
                 If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    TopLeftColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    Color1 = node.Attributes.GetNamedItem("value").Value.ToString
+                    TopLeftColor.Color = Color.FromName(Color1)
                 End If
                 If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    BottomRightColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    Color2 = node.Attributes.GetNamedItem("value").Value.ToString
+                    BottomRightColor.Color = Color.FromName(Color2)
                 End If
             End If
         Next
