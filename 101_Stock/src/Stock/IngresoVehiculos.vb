@@ -66,10 +66,12 @@ Partial Public Class IngresoVehiculos
                 End If
                 If oNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
                     ' The value is read as a color name, not as a number or RGB triple.
-                    Me.TopLeftColor.Color = Color.FromName(oNode.Attributes.GetNamedItem("value").Value.ToString)
+                    Color1 = oNode.Attributes.GetNamedItem("value").Value.ToString
+                    Me.TopLeftColor.Color = Color.FromName(Color1)
                 End If
                 If oNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    Me.BottomRightColor.Color = Color.FromName(oNode.Attributes.GetNamedItem("value").Value.ToString)
+                    Color2 = oNode.Attributes.GetNamedItem("value").Value.ToString
+                    Me.BottomRightColor.Color = Color.FromName(Color2)
                 End If
             End If
         Next
