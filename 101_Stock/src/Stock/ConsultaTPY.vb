@@ -394,10 +394,10 @@ Partial Public Class ConsultaTPY
     Private Sub TextBox5_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox5.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox1.Focus()
+                TextBox4.Focus()
                 e.Handled = True
             Case Keys.Down
-                TextBox4.Focus()
+                Fecha1.Focus()
                 e.Handled = True
         End Select
     End Sub
