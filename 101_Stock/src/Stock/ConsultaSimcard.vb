@@ -424,10 +424,10 @@ Partial Public Class ConsultaSimcard
         Select Case e.KeyCode
 
             Case Keys.Up
-                TextBox1.Focus()
+                TextBox4.Focus()
                 e.Handled = True
             Case Keys.Down
-                TextBox4.Focus()
+                Fecha1.Focus()
                 e.Handled = True
 
         End Select
