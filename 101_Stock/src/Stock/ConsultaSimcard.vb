@@ -534,7 +534,7 @@ Partial Public Class ConsultaSimcard
                 Fecha3.Focus()
                 e.Handled = True
             Case Keys.Down
-                TextBox1.Focus()
+                TextBox10.Focus()
                 e.Handled = True
 
         End Select
@@ -546,10 +546,10 @@ Partial Public Class ConsultaSimcard
         Select Case e.KeyCode
 
             Case Keys.Up
-                Fecha3.Focus()
+                Fecha4.Focus()
                 e.Handled = True
             Case Keys.Down
-                Fecha4.Focus()
+                TextBox1.Focus()
                 e.Handled = True
 
         End Select
