@@ -644,8 +644,8 @@ Partial Public Class ControlCargaAjustes
 
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         Dim Cadena As Object
-        Cadena = "/0123456789" & Chr(8) & Chr(13) & " "
-        ' Only digits, '/', space, Backspace and Enter get through; every other key is set to 0
+        Cadena = "/0123456789*" & Chr(8) & Chr(13) & " "
+        ' Only digits, '/', '*', space, Backspace and Enter get through; every other key is set to 0
         ' and swallowed by the Handled check below.
         If InStr(Cadena, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
@@ -678,7 +678,7 @@ Partial Public Class ControlCargaAjustes
 
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         Dim Cadena As Object
-        Cadena = "/0123456789" & Chr(8) & Chr(13) & " "
+        Cadena = "/0123456789*" & Chr(8) & Chr(13) & " "
         If InStr(Cadena, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
