@@ -371,7 +371,7 @@ Partial Public Class ControlCargaTransferencia
 
     Private Sub TextBox15_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox15.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
-        Dim Y As Object = "/0123456789" & Chr(8) & Chr(13) & Chr(32)
+        Dim Y As Object = "/0123456789*" & Chr(8) & Chr(13) & Chr(32)
         If InStr(CStr(Y), Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
@@ -392,7 +392,7 @@ Partial Public Class ControlCargaTransferencia
 
     Private Sub TextBox16_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox16.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
-        Dim Y As Object = "/0123456789" & Chr(8) & Chr(13) & Chr(32)
+        Dim Y As Object = "/0123456789*" & Chr(8) & Chr(13) & Chr(32)
         If InStr(CStr(Y), Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else
