@@ -82,12 +82,12 @@ Partial Public Class ControlCargaOrdenTransferencia
                     If _Configuraciones.Attributes.GetNamedItem("value").Value = "1" Then Me.WindowState = FormWindowState.Maximized Else WindowState = FormWindowState.Normal
                 End If
                 If _Configuraciones.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor1" Then
-                    ' Color.FromName gives a colour with ARGB value 0 for a name it does not know,
-                    ' so an unknown stored name paints that end of the gradient with it.
-                    TopLeftColor.Color = System.Drawing.Color.FromName(_Configuraciones.Attributes.GetNamedItem("value").Value.ToString)
+                    ' AColor reads a custom colour's hex ARGB name; another name it does not know
+                    ' gives a colour with ARGB value 0, which paints that end of the gradient.
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(_Configuraciones.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If _Configuraciones.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(_Configuraciones.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(_Configuraciones.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
