@@ -93,10 +93,10 @@ Partial Public Class ConsultaProductos
                     End If
                 End If
                 If objNode.Attributes.GetNamedItem("key").Value = "ConsultaProductosColor1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(objNode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(objNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If objNode.Attributes.GetNamedItem("key").Value = "ConsultaProductosColor2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(objNode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(objNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
