@@ -131,13 +131,13 @@ Partial Public Class ConsultaProductosConPedido
                 End If
 
                 If nodo.Attributes.GetNamedItem("key").Value = "PreciosColor1" Then
-                    ' Color.FromName does not throw on an unknown name; it returns a colour that
+                    ' AColor does not throw on an unknown name; it returns a colour that
                     ' is not a known colour.
-                    Me.TopLeftColor.Color = System.Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
                 If nodo.Attributes.GetNamedItem("key").Value = "PreciosColor2" Then
-                    Me.BottomRightColor.Color = System.Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
