@@ -75,10 +75,10 @@ Partial Public Class ConsultaResumenVentaCliente
                         End If
 
                     Case "RangoResumenComprasColor1"
-                        Me.TopLeftColor.Color = Color.FromName(elemento.Attributes.GetNamedItem("value").Value.ToString)
+                        Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(elemento.Attributes.GetNamedItem("value").Value.ToString)
 
                     Case "RangoResumenComprasColor2"
-                        Me.BottomRightColor.Color = Color.FromName(elemento.Attributes.GetNamedItem("value").Value.ToString)
+                        Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(elemento.Attributes.GetNamedItem("value").Value.ToString)
 
                 End Select
             End If
