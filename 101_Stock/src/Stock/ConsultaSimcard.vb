@@ -64,10 +64,10 @@ Partial Public Class ConsultaSimcard
                     End If
                 End If
                 If xNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = Color.FromName(xNode.Attributes.GetNamedItem("value").Value.ToString())
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(xNode.Attributes.GetNamedItem("value").Value.ToString())
                 End If
                 If xNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = Color.FromName(xNode.Attributes.GetNamedItem("value").Value.ToString())
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(xNode.Attributes.GetNamedItem("value").Value.ToString())
                 End If
             End If
         Next
