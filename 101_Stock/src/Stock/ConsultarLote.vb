@@ -75,10 +75,10 @@ Partial Public Class ConsultarLote
                     End If
                 End If
                 If nodoXML.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    TopLeftColor.Color = Color.FromName(nodoXML.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodoXML.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodoXML.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    BottomRightColor.Color = Color.FromName(nodoXML.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodoXML.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
