@@ -113,14 +113,14 @@ Partial Public Class ControlCargaAjustes
                 End If
                 If Nodo.Attributes.GetNamedItem("key").Value = "ControlCargaAjustesColor1" Then
 
-                    ' Stored as a colour name and read back with Color.FromName. The saving side
+                    ' Stored as a colour name and read back with AColor. The saving side
                     ' must keep writing the name form.
-                    Me.TopLeftColor.Color = System.Drawing.Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(Nodo.Attributes.GetNamedItem("value").Value.ToString)
 
                 End If
                 If Nodo.Attributes.GetNamedItem("key").Value = "ControlCargaAjustesColor2" Then
 
-                    Me.BottomRightColor.Color = System.Drawing.Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(Nodo.Attributes.GetNamedItem("value").Value.ToString)
 
                 End If
             End If
