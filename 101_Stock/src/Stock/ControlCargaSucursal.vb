@@ -21,7 +21,7 @@ Partial Public Class ControlCargaSucursal
 
 
     ''' <summary>
-    ''' Stores Color.Name, the form that Configuraciones reads back through Color.FromName. Refresh
+    ''' Stores Color.Name, the form that Configuraciones reads back through AColor. Refresh
     ''' repaints the gradient with the new colour.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged, TopLeftColor.ColorChanged
@@ -61,7 +61,7 @@ Partial Public Class ControlCargaSucursal
     ''' Reads ElriVo.xml from the folder of the executing assembly. Each "add" node under
     ''' configuration/Usuario must carry both key and value attributes. Key equal to the form Name
     ''' gives "1" for maximized and anything else for normal; Name &amp; "Color1" and Name &amp;
-    ''' "Color2" hold colour names for Color.FromName. A missing file or section throws out of
+    ''' "Color2" hold colour names for AColor. A missing file or section throws out of
     ''' _Load.
     ''' </summary>
     Private Sub Configuraciones()
@@ -91,11 +91,11 @@ Partial Public Class ControlCargaSucursal
                 End If
 
                 If (nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1") Then
-                    Me.TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
                 If (nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2") Then
-                    Me.BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
