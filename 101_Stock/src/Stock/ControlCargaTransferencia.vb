@@ -72,11 +72,11 @@ Partial Public Class ControlCargaTransferencia
                 End If
 
                 If oXmlNode.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(oXmlNode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(oXmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
                 If oXmlNode.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(oXmlNode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(oXmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
