@@ -117,10 +117,10 @@ Partial Public Class ControlCargaTransferenciaCheckeada
                 End If
                 If category.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor1" Then
                     ' The stored value is a color name as written by ColorChanged.
-                    TopLeftColor.Color = Color.FromName(category.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(category.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If category.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor2" Then
-                    BottomRightColor.Color = Color.FromName(category.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(category.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
