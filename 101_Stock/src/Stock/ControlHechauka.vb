@@ -158,11 +158,13 @@ Partial Public Class ControlHechauka
     ''' form is minimized, and the Catch then leaves the background unpainted.
     ''' </summary>
     Protected Overrides Sub OnPaintBackground(ByVal e As System.Windows.Forms.PaintEventArgs)
-        Dim v As System.Drawing.Brush
+        Dim v As System.Drawing.Brush = Nothing
         Try
             v = New System.Drawing.Drawing2D.LinearGradientBrush(Me.ClientRectangle, TopLeftColor.Color, BottomRightColor.Color, System.Drawing.Drawing2D.LinearGradientMode.ForwardDiagonal)
             e.Graphics.FillRectangle(v, Me.ClientRectangle)
         Catch
+        Finally
+            If v IsNot Nothing Then v.Dispose()
         End Try
     End Sub
     ''' <summary>
