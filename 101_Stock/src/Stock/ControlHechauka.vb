@@ -319,9 +319,9 @@ ErrLeer:
                     Principal.Mensaje("Ingrese el nombre de la Hoja de la Planilla", Nothing)
                     FlatComboBox1.Focus()
                 Else
-                    ' Only the case where both dates are empty is caught here. CDate below needs
-                    ' each one to hold a valid date.
-                    If Me.Fecha1.FechaCadena = "" And Fecha2.FechaCadena = "" Then
+                    ' The period needs both dates, since CDate below needs each one to hold a
+                    ' valid date.
+                    If Me.Fecha1.FechaCadena = "" Or Fecha2.FechaCadena = "" Then
                         Principal.Mensaje("Ingrese el periodo a comparar", Nothing)
                     Else
                         ' The comparison is done on dates, because comparing day-first strings
