@@ -385,6 +385,7 @@ ErrLeer:
 
         total_exenta_txt = 0
         total_exenta_sis = 0
+        monto_total_cab = Nothing
 
 
         dtEsencial.Clear()
@@ -568,9 +569,8 @@ ErrLeer:
 
                             End If
                         Else
-                            ' With no header row in the sheet, monto_total_cab keeps the previous
-                            ' run's value, or stays Nothing, which CDec turns into 0 at the
-                            ' difference below.
+                            ' With no header row in the sheet, monto_total_cab stays Nothing,
+                            ' which CDec turns into 0 at the difference below.
                             monto_total_cab = dtEsencial.Rows(contx).Item(12)
                         End If
                     End If
