@@ -696,8 +696,10 @@ ErrLeer:
                 outputFile.Write(datos, 0, datos.Length)
                 outputFile.Close()
             Catch ex As Exception
-                ' A write failure only reaches the debug output. Notepad is still started below.
+                ' A write failure is shown to the user and Notepad is not started.
                 Debug.WriteLine(ex.ToString())
+                MsgBox(ex.Message)
+                Exit Sub
             End Try
             Dim pid As Integer
             ' The path is quoted because the date and time part of the file name contains a space.
