@@ -782,16 +782,18 @@ ErrLeer:
     End Sub
 
     ''' <summary>
-    ''' Leaving the path box reloads the sheet names from the typed path, the same way as the browse
-    ''' button.
+    ''' Leaving the path box reloads the sheet names from the typed path when it has changed or no
+    ''' sheets are listed, the same way as the browse button.
     ''' </summary>
     Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
-        Me.directorio = Me.TextBox1.Text
-        If directorio <> "" Then
+        If Me.TextBox1.Text <> Me.directorio Or Me.FlatComboBox1.Items.Count = 0 Then
+            Me.directorio = Me.TextBox1.Text
+            If directorio <> "" Then
 
-            Me.FlatComboBox1.Items.Clear()
-            Leerotro(directorio)
-            Me.Refresh()
+                Me.FlatComboBox1.Items.Clear()
+                Leerotro(directorio)
+                Me.Refresh()
+            End If
         End If
         Me.FlatComboBox1.Focus()
     End Sub
