@@ -269,6 +269,7 @@ ErrLeer:
             MsgBox("El archivo xls que especificó no existe. Verifique la ruta", vbExclamation, Me.ProductName)
             Exit Sub
         End If
+        On Error GoTo ErrLeer
         Me.Refresh()
         Dim x1 As Object, x1Hoja As Object
 
@@ -294,6 +295,7 @@ ErrLeer:
         x1 = Nothing
         Me.FlatComboBox1.SelectedIndex = 0
         Exit Sub
+ErrLeer:
         MsgBox(Err.Description)  'Me avisa de la descripción de los errores.
         On Error Resume Next
         x1.Quit()
