@@ -227,6 +227,30 @@ Public Class RemisionTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Control de Carga de Remisión: a currency with a rate for the end date shows it; another one with no rate for
+    ''' that date then leaves the rate box empty, not the first one's rate, which the report would take.
+    ''' </summary>
+    <Fact>
+    Public Sub ControlEnvioRemision_UnaMonedaSinCotizacionNoDejaLaCotizacionDeLaAnterior()
+        Valor("IF NOT EXISTS (SELECT 1 FROM MONEDA WHERE CODMONEDA = 1) INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, PRIORIDAD, DECIMALES) VALUES (1, 1, 'GS', 'GUARANIES', 1, 0)")
+        Valor("IF NOT EXISTS (SELECT 1 FROM MONEDA WHERE CODMONEDA = 2) INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, PRIORIDAD, DECIMALES) VALUES (2, 1, 'US', 'DOLARES', 0, 2)")
+        Valor("INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, PRIORIDAD, DECIMALES) VALUES (151, 1, 'EU', 'EUROS', 0, 2)")
+        Valor("INSERT INTO COTIZACION (CODMONEDA, CODEMPRESA, FECHAMOVIMIENTO, FACTORVENTA, FACTORCOBRO) VALUES (1, 1, CONVERT(DATETIME, '02/01/2020', 103), 1, 1), (2, 1, CONVERT(DATETIME, '02/01/2020', 103), 7300, 7300)")
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim pantalla = CType(Sesion.Pulsar("ControlDeCargaDeRemisiónToolStripMenuItem"), ControlEnvioRemisión)
+            pantalla.Fecha2.Text = "02/01/2020"
+            Escribir(pantalla.txtNumSucursalDesde9, "US")
+            Dim conCotizacion = pantalla.TxtMoneda1.Text
+            Escribir(pantalla.txtNumSucursalDesde9, "EU")
+            Assert.NotEqual("", conCotizacion)
+            Assert.Equal("", pantalla.TxtMoneda1.Text)
+            pantalla.Close()
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
     ''' <summary>Each item of the menus that MDIStock2.13 handles opens its screen (as a window of the main one, or as a dialog).</summary>
     <Fact>
     Public Sub MenusDeMDIStock2_13_CadaItemAbreSuPantalla()
