@@ -88,6 +88,7 @@ Partial Public Class productosprecio
         Catch
         Finally
             If Not pincel Is Nothing Then
+                pincel.Dispose()
             End If
         End Try
     End Sub
