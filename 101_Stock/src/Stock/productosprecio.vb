@@ -425,6 +425,8 @@ ErrLeer:
                         fs.Close()
                     Catch ex As Exception
                         Debug.WriteLine(ex.ToString)
+                        MsgBox(ex.Message)
+                        Exit Sub
                     End Try
 
 
