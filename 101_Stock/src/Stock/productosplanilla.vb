@@ -863,8 +863,8 @@ ErrLeer:
                 Dim ruta_bd As String = raiz_bd & "Producto_" & System.DateTime.Now.ToString().Replace("/", ".").Replace(":", ".") & ".txt"
                 Try
 
-                    ' An error while writing the log only reaches debug output. The summary box
-                    ' and Notepad still follow.
+                    ' An error while writing the log is shown. The summary box still follows, and
+                    ' Notepad only when the file exists.
                     Dim fs As System.IO.FileStream = System.IO.File.Create(ruta_bd)
                     varproducto = "Ingresados: " & CONT & System.Environment.NewLine & _
                                   "No ingresados:" & chao & System.Environment.NewLine & System.Environment.NewLine & "==============================================================================" & System.Environment.NewLine & _
@@ -878,6 +878,7 @@ ErrLeer:
                     fs.Close()
                 Catch ex As Exception
                     Diagnostics.Debug.WriteLine(ex.ToString())
+                    MsgBox(ex.Message, MsgBoxStyle.Critical)
                 End Try
 
 
@@ -887,9 +888,9 @@ ErrLeer:
                 End If
 
                 bd = True
-                If bd = True Then
+                If bd = True AndAlso System.IO.File.Exists(ruta_bd) Then
                     ' bd was just set to True, so the log opens in Notepad after every import that
-                    ' had rows.
+                    ' had rows and wrote its log.
                     Shell("Notepad.exe " & ruta_bd, AppWinStyle.NormalFocus)
                 End If
             Else
