@@ -673,6 +673,11 @@ Err_Renamed:
     End Sub
 
     Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
+        ' The same path with its sheets listed is not read again.
+        If Me.TextBox1.Text = Me.directorio AndAlso Me.FlatComboBox1.Items.Count > 0 Then
+            Me.FlatComboBox1.Focus()
+            Exit Sub
+        End If
         Me.directorio = TextBox1.Text
 
         ' Leaving the path box lists the sheets of the typed workbook. The list is cleared
