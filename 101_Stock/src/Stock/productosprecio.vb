@@ -505,6 +505,11 @@ ErrLeer:
 #End Region
 
     Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
+        ' The same path with its sheets listed is not read again.
+        If TextBox1.Text = directorio AndAlso FlatComboBox1.Items.Count > 0 Then
+            FlatComboBox1.Focus()
+            Exit Sub
+        End If
         directorio = TextBox1.Text
         If directorio <> "" Then
             FlatComboBox1.Items.Clear()
