@@ -374,6 +374,7 @@ Err_Renamed:
             MsgBox("El archivo xls que especificó no existe. Verifique la ruta", MsgBoxStyle.Critical)
             Exit Sub
         End If
+        On Error GoTo Err_Renamed
 
         'CREANDO OBJETO EXCEL
 
