@@ -220,6 +220,7 @@ errsub:
             MsgBox("El archivo xls que especificó no existe. Verifique la ruta", MsgBoxStyle.Critical)
             Exit Sub
         End If
+        On Error GoTo errsub
 
         Me.Refresh()
 
