@@ -252,6 +252,7 @@ ErrLeer:
             MsgBox("El archivo xls que especificó no existe. Verifique la ruta", MsgBoxStyle.Critical)
             Exit Sub
         End If
+        On Error GoTo ErrLeer
         Me.Refresh()
         Dim objetoExcel As Object
         objetoExcel = CreateObject("Excel.Application")
@@ -285,6 +286,7 @@ ErrLeer:
         FlatComboBox1.SelectedIndex = 0
         Exit Sub
 
+ErrLeer:
         MsgBox(Err.Description)
 
         On Error Resume Next
