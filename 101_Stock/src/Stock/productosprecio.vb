@@ -181,6 +181,7 @@ ErrLeer:
             MsgBox("El archivo xls que especificó no existe. Verifique la ruta", MsgBoxStyle.Critical)
             Exit Sub
         End If
+        On Error GoTo ErrLeer
 
         Me.Refresh()
         xlApp = CreateObject("Excel.Application")
@@ -205,6 +206,7 @@ ErrLeer:
         FlatComboBox1.SelectedIndex = 0
         Exit Sub
 
+ErrLeer:
         MsgBox(Err.Description)
         On Error Resume Next
         xlApp.Quit()
