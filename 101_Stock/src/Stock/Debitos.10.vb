@@ -518,7 +518,6 @@ Partial Public Class Debitos
                     'si el producto es distinto de normal
                     If TextBox19.Text.Trim = "NOR" Then
 
-                        TxtMoneda29.Text = porcen
                         TxtMoneda29.ReadOnly = False
                         TxtMoneda30.ReadOnly = False
                         comision = sentFuncion.TraeImporte("PORCENCOMI", "VENDEDOR", "NUMVENDEDOR", TextBox7.Text, EmpCodigo)
@@ -527,6 +526,7 @@ Partial Public Class Debitos
                         coddesc = sentFuncion.Validar_Tabla("CODDESCUENTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo)
 
                         porcen = sentFuncion.Validar_Tabla("PORCENTAJEDESCUENTO", "DESCUENTOPRODUCTO", "CODDESCUENTO", coddesc, EmpCodigo)
+                        TxtMoneda29.Text = porcen
                     Else
                         TxtMoneda29.ReadOnly = True
 
