@@ -119,10 +119,10 @@ Partial Public Class Debitos
         ' the due date sets linea. After the row is added, the text switches so the second block
         ' runs in the same call and returns focus to the instalment number.
         If textfocus2.Text = "linea" Then
-            agregarNuevaCuota()
-
-            textfocus2.Text = "agregarcuotas()"
-            textfocus2.Focus()
+            If agregarNuevaCuota() Then
+                textfocus2.Text = "agregarcuotas()"
+                textfocus2.Focus()
+            End If
         End If
         If textfocus2.Text = "agregarcuotas()" Then
             agregarcuotas()
@@ -234,6 +234,7 @@ Partial Public Class Debitos
 
                 DgCuotas.DataSource = myDataSet2.Tables("detCobranza")
                 MakeTotalesCobranza()
+                Return True
             End If
         End If
 
@@ -440,6 +441,7 @@ Partial Public Class Debitos
             ' This DataSet has no detCobranza table, so the grid is bound to Nothing and shows
             ' empty.
             myDataSet2 = New DataSet("detCobranza")
+            MakeTableFpago()
             DgCuotas.DataSource = myDataSet2.Tables("detCobranza")
         End If
         EstadoDetalle2 = 0
@@ -528,6 +530,7 @@ Partial Public Class Debitos
             TextBox5.Text = CDate(TextBox5.Text)
         Else
             Mensaje("La fecha introducida no es válida")
+            TextBox5.Focus()
         End If
         If TextBox5.Text = "" Then
             Mensaje("La fecha del comprobante no puede quedar en blanco")
