@@ -565,8 +565,8 @@ Partial Public Class Debitos
         Dim cotizacion = TxtMoneda1.Text
         cotizacion = cotizacion.Replace(".", "")
         cotizacion = cotizacion.Replace(",", ".")
-        ' Only an exact "0" becomes "1", so the SQL divides by 1 instead of 0.
-        If cotizacion = "0" Then
+        ' Any zero value becomes "1", so the SQL divides by 1 instead of 0.
+        If Decimal.Parse(cotizacion, NumberStyles.Number, CultureInfo.InvariantCulture) = 0 Then
             cotizacion = "1"
         End If
         Dim iva As String
