@@ -183,9 +183,9 @@ Partial Public Class Debitos
         ' After an add, MakeDataSet_Debitos leaves ultimaLinea at 0, so it is pointed at the last
         ' row.
         If ultimaLinea = 0 Then
-            ultimaLinea = detVentas.Rows.Count - 1
+            ultimaLinea = detVentas.Rows.Count
         End If
-        Dim posCelda As New DataGridCell(ultimaLinea, 0)
+        Dim posCelda As New DataGridCell(ultimaLinea - 1, 0)
         dgDetalle.CurrentCell = posCelda
     End Sub
     ''' <summary>
@@ -326,9 +326,8 @@ Partial Public Class Debitos
             detVentas.Rows(Me.Linea - 1).Item("CodProducto") = CodProducto
             detVentas.Rows(Me.Linea - 1).Item("CodMoneda") = sentFuncion.Validar_Tabla("CODMONEDA", "PRODUCTOS", "CODPRODUCTO", CodProducto, EmpCodigo)
             detVentas.Rows(Me.Linea - 1).Item("LINEAPEDIDO") = lineaPedido
-            ' agregarDetalle_Debito keeps this index because it is nonzero, except when the
-            ' updated row is at index 0.
-            ultimaLinea = Me.Linea - 1
+            ' agregarDetalle_Debito keeps this 1-based line because it is nonzero.
+            ultimaLinea = Me.Linea
             ' Both values are cleared so the next call starts from a fresh search.
             Me.Linea = 0
             EstadoDetalle = 0
