@@ -357,6 +357,7 @@ Partial Public Class Debitos
             Dim ds As New DataSet
 
             TextBox14.DataBindings.Clear()
+            TextBox14.Tag = 0
 
             ds = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", Principal.EmpCodigo)
 
