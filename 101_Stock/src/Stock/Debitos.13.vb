@@ -510,10 +510,15 @@ Partial Public Class Debitos
         frmRemision.ShowDialog()
         frmRemision.Dispose()
 
-        imp.SetDataSource(vReportes.ImpRemision(p, Principal.EmpCodigo, Principal.EmpDescripcion, Principal.SucCodigo, Principal.SucDescripcion, Me.TextBox1.Text, canDecimales, detRemision))
-        imp.PrintOptions.PrinterName = nomImpresora
-        ' One copy, not collated. Start and end pages of 0 print every page.
-        imp.PrintToPrinter(1, False, 0, 0)
+        Try
+            imp.SetDataSource(vReportes.ImpRemision(p, Principal.EmpCodigo, Principal.EmpDescripcion, Principal.SucCodigo, Principal.SucDescripcion, Me.TextBox1.Text, canDecimales, detRemision))
+            imp.PrintOptions.PrinterName = nomImpresora
+            ' One copy, not collated. Start and end pages of 0 print every page.
+            imp.PrintToPrinter(1, False, 0, 0)
+        Finally
+            imp.Close()
+            imp.Dispose()
+        End Try
     End Sub
     Private Sub MakeTableRemision()
         detRemision = New DataTable("detRemision")
