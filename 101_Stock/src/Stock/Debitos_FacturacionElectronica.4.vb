@@ -202,7 +202,7 @@ Partial Public Class Debitos_FacturacionElectronica
         ' - 20) = 540 and the taxed amount and tax are 0.
         If (TxtMoneda6.Text = 0 And iva_neto <> 100) Or
             comisionNet = 0 Then
-            myTotalNeto = Math.Round(myCantidad * (PrecioVentaLinea - Math.Round((PrecioVentaLinea * iva_neto) / 100, canDecimales)), canDecimales)
+            myTotalNeto = Math.Round(myCantidad * (PrecioVentaLinea - Math.Round((PrecioVentaLinea * porcenDescLin) / 100, canDecimales)), canDecimales)
             myPrecioVentaNeto = 0
             myPorcentajeIva = 0
             If IvaTotal = 0 Then
@@ -210,7 +210,7 @@ Partial Public Class Debitos_FacturacionElectronica
             End If
         Else
             myTotalNeto = 0
-            myPrecioVentaNeto = Math.Round(myCantidad * (PrecioVentaLinea - Math.Round((PrecioVentaLinea * iva_neto) / 100, canDecimales)), canDecimales)
+            myPrecioVentaNeto = Math.Round(myCantidad * (PrecioVentaLinea - Math.Round((PrecioVentaLinea * porcenDescLin) / 100, canDecimales)), canDecimales)
             If IvaTotal = 0 Then
                 IvaTotal = PrecioVentaLinea - myPorcentajeDescuento
             End If
