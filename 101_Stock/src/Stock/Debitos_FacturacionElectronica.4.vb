@@ -259,8 +259,8 @@ Partial Public Class Debitos_FacturacionElectronica
             detVentas.Rows(Me.Linea - 1).Item("CodProducto") = sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
             detVentas.Rows(Me.Linea - 1).Item("CodMoneda") = sentFuncion.Validar_Tabla("CODMONEDA", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
             detVentas.Rows(Me.Linea - 1).Item("LINEAPEDIDO") = lineaPedido
-            ' Keeps the zero-based index of the edited row; after an append it is 0.
-            ultimaLinea = Me.Linea - 1
+            ' Keeps the 1-based number of the edited row; after an append it is 0.
+            ultimaLinea = Me.Linea
 
             ' The edit state is cleared so the next entry appends a row.
             Me.Linea = 0
