@@ -172,8 +172,8 @@ Partial Public Class Debitos_FacturacionElectronica
         limpiarDetalle()
         ' ultimaLinea 0 means "select the last row". DataGridCell rows are 0-based, so 3 rows
         ' select row 2.
-        If ultimaLinea = 0 Then ultimaLinea = detVentas.Rows.Count - 1
-        Dim cell As New DataGridCell(ultimaLinea, 0)
+        If ultimaLinea = 0 Then ultimaLinea = detVentas.Rows.Count
+        Dim cell As New DataGridCell(ultimaLinea - 1, 0)
         dgDetalle.CurrentCell = cell
     End Sub
     Private Sub txtFocus_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFocus.GotFocus
