@@ -87,6 +87,7 @@ Partial Public Class Debitos_FacturacionElectronica
             MakeDataStyleCobranza()
             DgCuotas.DataSource = myDataSet2.tables("detCobranza")
             MakeTotalesCobranza()
+            Return True
         End Function
         Private Function GeneraCuotas()
             ' A new DataSet and table are built, so any instalments generated earlier are
@@ -264,6 +265,7 @@ Partial Public Class Debitos_FacturacionElectronica
                 ' This DataSet has no table named "detCobranza". The lookup returns Nothing, which
                 ' empties the grid.
                 myDataSet2 = New DataSet("detCobranza")
+                MakeTableFpago()
                 DgCuotas.DataSource = myDataSet2.tables("detCobranza")
             End If
             EstadoDetalle2 = 0
@@ -350,6 +352,7 @@ Partial Public Class Debitos_FacturacionElectronica
                 TextBox5.Text = CDate(TextBox5.Text)
             Else
                 Mensaje("La fecha introducida no es válida")
+                TextBox5.Focus()
             End If
             If TextBox5.Text = "" Then
                 Mensaje("La fecha del comprobante no puede quedar en blanco")
