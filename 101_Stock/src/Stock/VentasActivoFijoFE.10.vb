@@ -473,9 +473,10 @@ Partial Public Class VentasActivoFijoFE
     ''' </summary>
     Private Sub textfocus2_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles textfocus2.GotFocus
         If textfocus2.Text = "linea" Then
-            agregarNuevaCuota()
-            textfocus2.Text = "agregarcuotas()"
-            textfocus2.Focus()
+            If agregarNuevaCuota() Then
+                textfocus2.Text = "agregarcuotas()"
+                textfocus2.Focus()
+            End If
         End If
         If textfocus2.Text = "agregarcuotas()" Then
             agregarcuotas()
