@@ -93,7 +93,7 @@ Partial Public Class VentasActivoFijoFE
                 MakeDataStyleCobranza()
                 DgCuotas.DataSource = myDataSet2.Tables("detCobranza")
                 MakeTotalesCobranza()
-
+                Return True
             End If
 
 
@@ -424,6 +424,7 @@ Partial Public Class VentasActivoFijoFE
             ' The name given here is the DataSet name, not a table name. The lookup below
             ' therefore finds no table, and the grid is left with no data source.
             myDataSet2 = New DataSet("detCobranza")
+            MakeTableFpago()
             DgCuotas.DataSource = myDataSet2.Tables("detCobranza")
         End If
 
@@ -553,7 +554,7 @@ Partial Public Class VentasActivoFijoFE
                 TextBox5.Text = CType(TextBox5.Text, Date)
             Else
                 Mensaje("La fecha introducida no es válida")
-
+                TextBox5.Focus()
             End If
 
             ' Blank text also fails IsDate, so a blank field gets both messages.
