@@ -33,8 +33,8 @@ Partial Public Class VentasActivoFijoFE
             montoiva = porcentajedescuentolista
         End If
         Dim porcentajedescuento As Decimal = desclinea
-        ' The capped percentage feeds descuentoiva, descuento and PorDesc. The exenta and gravadas
-        ' amounts use desclinea as entered.
+        ' The capped percentage feeds descuentoiva, descuento, PorDesc and the exenta and gravadas
+        ' amounts.
         If porcentajedescuento > 100 Then
             porcentajedescuento = 100
         End If
@@ -53,7 +53,7 @@ Partial Public Class VentasActivoFijoFE
         If TxtMoneda6.Text = 0 And desclinea <> 100 Or montoiva = 0 Then
             ' The per-unit discount is rounded before it is multiplied by the quantity. Example:
             ' quantity 3, price 200, discount 10 and canDecimales 0 give 3 * (200 - 20) = 540.
-            exenta = Math.Round(cantidad * (precioventabruta - Math.Round(((precioventabruta * desclinea) / 100), canDecimales)), canDecimales)
+            exenta = Math.Round(cantidad * (precioventabruta - Math.Round(((precioventabruta * porcentajedescuento) / 100), canDecimales)), canDecimales)
             gravadas = 0
             ivaneto = 0
             ' precioventaneta starts at 0, so this always takes the discounted unit price.
@@ -62,7 +62,7 @@ Partial Public Class VentasActivoFijoFE
             End If
         Else
             exenta = 0
-            gravadas = Math.Round(cantidad * (precioventabruta - Math.Round((precioventabruta * desclinea / 100), canDecimales)), canDecimales)
+            gravadas = Math.Round(cantidad * (precioventabruta - Math.Round((precioventabruta * porcentajedescuento / 100), canDecimales)), canDecimales)
             If precioventaneta = 0 Then
                 precioventaneta = precioventabruta - descuentoiva
             End If
