@@ -235,12 +235,12 @@ Partial Public Class VentasActivoFijoFE
     End Sub
 
     Private Sub BuscarProductosUltimo()
-        ' Turns "1.234,56" into "1234.56". Only the exact text "0" becomes 1, which keeps the SQL
+        ' Turns "1.234,56" into "1234.56". Any zero value becomes 1, which keeps the SQL
         ' division by cotiz away from zero.
         Dim cotiz As String = TxtMoneda1.Text
         cotiz = cotiz.Replace(".", "")
         cotiz = cotiz.Replace(",", ".")
-        If cotiz = "0" Then cotiz = "1"
+        If Val(cotiz) = 0 Then cotiz = "1"
         Dim tipocambio As String
         If CALCIVA = 0 Then
             tipocambio = TxtMoneda19.Text
