@@ -94,8 +94,7 @@ Partial Public Class DebitosMod
             ivaporcent = ivaporcent
         End If
         porcdesc = descuentolinea
-        ' The cap applies to desc, Descuento and PorDesc; the amounts below use descuentolinea as
-        ' entered.
+        ' The cap applies to desc, Descuento, PorDesc and the amounts below.
         If porcdesc > 100 Then porcdesc = 100
         desc = ((precio * porcdesc) / 100)
         ' Example: quantity 3, price 200, 10% gives desc 20 per unit and Descuento 60 for the
@@ -107,7 +106,7 @@ Partial Public Class DebitosMod
             ' The unit discount is rounded before it is multiplied. Math.Round rounds halves to
             ' even: with canDecimales 0, price 105 and 10%, the discount 10.5 becomes 10, and
             ' quantity 2 gives 190.
-            exentaa = Math.Round(Cantidad * (precio - Math.Round((precio * descuentolinea) / 100, canDecimales)), canDecimales)
+            exentaa = Math.Round(Cantidad * (precio - Math.Round((precio * porcdesc) / 100, canDecimales)), canDecimales)
             gravadaa = 0
             iva = 0
             If neto = 0 Then
@@ -116,7 +115,7 @@ Partial Public Class DebitosMod
 
         Else
             exentaa = 0
-            gravadaa = Math.Round(Cantidad * (precio - Math.Round((precio * descuentolinea) / 100, canDecimales)), canDecimales)
+            gravadaa = Math.Round(Cantidad * (precio - Math.Round((precio * porcdesc) / 100, canDecimales)), canDecimales)
             If neto = 0 Then
                 neto = precio - desc
             End If
