@@ -88,7 +88,7 @@ Partial Public Class DebitosMod
         ts1.GridColumnStyles.Add(Col)
 
         Col = New DataGridTextBoxColumn
-        Col.MappingName = "CORTADOCAN"
+        Col.MappingName = "CORTADO"
         Col.HeaderText = "CAN  "
         Col.Width = 50
         ts1.GridColumnStyles.Add(Col)
