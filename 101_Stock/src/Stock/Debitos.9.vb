@@ -81,6 +81,7 @@ Partial Public Class Debitos
                     TextBox3.text = ""
                     Label20.Text = ""
                     TextBox3.Focus()
+                    Exit Sub
                 End If
                 If sentdetpc.ModificarActivoDetpc(Principal.EmpCodigo, Principal.SucCodigo, Principal.IpMaquina, TextBox3.Tag, Principal.UsuCodigo, 1) = False Then
                     Mensaje("Ha ocurrido un error al intentar activar esta máquina")
