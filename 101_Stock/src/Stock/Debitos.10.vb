@@ -270,6 +270,7 @@ Partial Public Class Debitos
             If TextBox9.Text.Length = 13 Then
                 If TextBox9.Text.Substring(0, 2) = "20" Then
                     CodigoBarra()
+                    Exit Sub
                 End If
             End If
 
