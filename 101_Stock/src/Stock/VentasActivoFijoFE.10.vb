@@ -16,10 +16,11 @@ Partial Public Class VentasActivoFijoFE
         If TextBox9.Text <> "" Then
             If (TextBox9.Text.Length = 13) Then
                 ' A 13-character code starting with "20" is a weighed-item label. CodigoBarra
-                ' rewrites TextBox9 to the embedded product code and re-enters this handler, so
-                ' the lookup below then runs on the rewritten code.
+                ' rewrites TextBox9 to the embedded product code and re-enters this handler, which
+                ' does the lookup on the rewritten code, so this call stops there.
                 If TextBox9.Text.Substring(0, 2) = "20" Then 'pefijo de 2 digitos
                     CodigoBarra()
+                    Exit Sub
                 End If
             End If
 
