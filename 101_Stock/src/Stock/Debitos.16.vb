@@ -36,8 +36,8 @@ Partial Public Class Debitos
             f.TextBox1.Text = NumeroCaja
             f.TextBox1.Tag = NumCaja
 
+            f.TabControl1.TabPages(2).Hide()
             f.TabControl1.TabPages(3).Hide()
-            f.TabControl1.TabPages(4).Hide()
             Dim qw = dtFormaCobro.Rows.Count
             ' The same dtFormaCobro is handed to both detFormaCobro and detFormaCobroDatos.
             f.detFormaCobro = dtFormaCobro
