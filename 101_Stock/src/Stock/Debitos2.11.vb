@@ -75,6 +75,8 @@ Namespace Stock
                     GroupBox14.Tag = sentFuncion.Descripcion_Tabla("ISNULL(CLIENTEEXENTO,0)", "CLIENTES", "CODCLIENTE", TextBox2.Tag, Principal.EmpCodigo)
                     If sentFuncion.Validar_Tabla("WHATSAPP", "CLIENTES", "CODCLIENTE", TextBox2.Tag, Principal.EmpCodigo) = 1 Then
                         TxtWhatsapp.Text = "W"
+                    Else
+                        TxtWhatsapp.Text = ""
                     End If
                     If GroupBox14.Tag = "1" Then
                         RadioButton10.Checked = True
