@@ -263,6 +263,11 @@ Namespace Stock
             If Me.cmdGrabar.Enabled Then
                 If Me.cmdGrabar.Text = "&Grabar" Then
                     If TextBox4.Text.Length > 0 Then
+                        If TextBox4.Text.Length < 8 Then
+                            Mensaje("El Número del Comprobante está incompleto")
+                            TextBox4.Focus()
+                            Exit Sub
+                        End If
                         Dim sufijo As String = TextBox4.Text.Substring(8, TextBox4.TextLength - 8)
 
                         If TextBox4.Text.Substring(3, 1) = "-" And TextBox4.Text.Substring(7, 1) = "-" Then
