@@ -268,13 +268,13 @@ Partial Public Class Debitos2
                     ' NOR products take their commission from the seller and leave discount and
                     ' commission editable.
                     If TextBox19.Text.Trim = "NOR" Then
-                        TxtMoneda29.Text = porcen
                         TxtMoneda29.ReadOnly = False
                         TxtMoneda30.ReadOnly = False
 
                         comision = Funcion.TraeImporte("PORCENCOMI", "VENDEDOR", "NUMVENDEDOR", TextBox7.Text, EmpCodigo)
                         Dim productoDescuento As Long = Validar_Tabla("CODDESCUENTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo)
                         porcen = Validar_Tabla("PORCENTAJEDESCUENTO", "DESCUENTOPRODUCTO", "CODDESCUENTO", productoDescuento, EmpCodigo)
+                        TxtMoneda29.Text = porcen
 
                     Else
                         TxtMoneda29.ReadOnly = True
