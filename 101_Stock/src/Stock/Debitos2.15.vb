@@ -491,7 +491,7 @@ Partial Public Class Debitos2
         montoDivision = TxtMoneda1.Text
         montoDivision = montoDivision.Replace(".", "")
         montoDivision = montoDivision.Replace(",", ".")
-        If montoDivision = "0" Then
+        If Val(montoDivision) = 0 Then
             montoDivision = "1"
         End If
         Dim ivaparaPrecioConIVA As String
