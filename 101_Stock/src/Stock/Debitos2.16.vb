@@ -564,6 +564,7 @@ Partial Public Class Debitos2
         imprimirRemision.PrintOptions.PrinterName = nomImpresora
         ' This prints one copy, not collated, and pages 0 to 0 print all pages.
         imprimirRemision.PrintToPrinter(1, False, 0, 0)
+        imprimirRemision.Dispose()
     End Sub
 
     Private Sub MakeTableRemision()
