@@ -242,6 +242,7 @@ Namespace Stock
                         TextBox3.Text = ""
                         Label20.Text = ""
                         TextBox3.Focus()
+                        Exit Sub
                     End If
 
                     If sentdetpc.ModificarActivoDetpc(Principal.EmpCodigo, Principal.SucCodigo, Principal.IpMaquina, CType(TextBox3.Tag, Long), Principal.UsuCodigo, 1) Then
