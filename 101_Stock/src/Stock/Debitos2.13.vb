@@ -21,11 +21,12 @@ Partial Public Class Debitos2
 
         If TextBox9.Text <> "" Then
             ' A 13-character code starting with "20" is read as a weighed-item label. CodigoBarra
-            ' replaces TextBox9 with the 5-digit product code, so the lookup below runs on that
-            ' code.
+            ' replaces TextBox9 with the 5-digit product code and runs this handler again on that
+            ' code, so this call stops there.
             If TextBox9.Text.Length = 13 Then 'SI EL LARGO ES IGUAL A 13 Leo codigo de barra
                 If TextBox9.Text.Substring(0, 2) = "20" Then
                     CodigoBarra()
+                    Exit Sub
 
                 End If
 
