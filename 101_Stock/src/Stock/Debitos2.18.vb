@@ -311,6 +311,7 @@ Partial Public Class Debitos2
         dr = sentVentas.Producto_Sucursal(codProducto, codSucursal)
         Dim products As Decimal
         If Not dr.HasRows Then
+            dr.Close()
             Return 0
         Else
             dr.Read()
