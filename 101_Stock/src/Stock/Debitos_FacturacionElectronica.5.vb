@@ -97,9 +97,9 @@ Partial Public Class Debitos_FacturacionElectronica
 
 
             ' The discounted quantity is rounded on its own before it is multiplied by the price.
-            ' With precio 1000, cantidad 3, PorDesc 10 and CANDECIMALES 0, 0.3 rounds to 0 and
+            ' With precio 1000, cantidad 3, porcDescLinea 10 and CANDECIMALES 0, 0.3 rounds to 0 and
             ' Exenta is 3000. Decimal Math.Round rounds halves to even, so 0.5 also gives 0.
-            Exenta = Math.Round(precio * (cantidad - (Math.Round(CDec(((CDec(cantidad) * CDec(PorDesc)) / 100)), CANDECIMALES))), CANDECIMALES)
+            Exenta = Math.Round(precio * (cantidad - (Math.Round(CDec(((CDec(cantidad) * CDec(porcDescLinea)) / 100)), CANDECIMALES))), CANDECIMALES)
             Gravada = 0
             newIva = 0
 
@@ -111,7 +111,7 @@ Partial Public Class Debitos_FacturacionElectronica
 
         Else
             Exenta = 0
-            Gravada = Math.Round(precio * (cantidad - (Math.Round(CDec(((CDec(cantidad) * CDec(PorDesc)) / 100)), CANDECIMALES))), CANDECIMALES)
+            Gravada = Math.Round(precio * (cantidad - (Math.Round(CDec(((CDec(cantidad) * CDec(porcDescLinea)) / 100)), CANDECIMALES))), CANDECIMALES)
             If NewPrecioVtaNeto = 0 Then
                 NewPrecioVtaNeto = cantidad - DescuentoLinea
             End If
