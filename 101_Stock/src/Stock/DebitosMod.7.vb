@@ -448,8 +448,8 @@ Partial Public Class DebitosMod
                     Else
                         Mensaje("El registro no se ha anulado")
                     End If
-                    Msg.Dispose()
                 End If
+                Msg.Dispose()
             End If
         Else
             MsgBox("No posee privilegios necesarios en el Sistema para Anular esta Venta. Comuníquese con el Administrador de Sistema. Gracias!!", MsgBoxStyle.Critical, "Error de Permiso")
