@@ -231,6 +231,7 @@ Namespace Stock
                         TextBox3.Text = ""
                         Label20.Text = ""
                         TextBox3.Focus()
+                        Exit Sub
                     End If
                     Dim resp2 As Boolean
                     resp2 = sentdetpc.ModificarActivoDetpc(EmpCodigo, SucCodigo, IpMaquina, TextBox3.Tag, UsuCodigo, 1)
@@ -252,6 +253,11 @@ Namespace Stock
                     If TextBox4.Text.Length > 0 Then
                         '001-001-0000000
                         Dim ptoexp As String
+                        If TextBox4.Text.Length < 8 Then
+                            Mensaje("El Número del Comprobante está incompleto")
+                            TextBox4.Focus()
+                            Exit Sub
+                        End If
                         ptoexp = TextBox4.Text.Substring(8, TextBox4.TextLength() - 8)
                         If TextBox4.Text.Substring(3, 1) = "-" And TextBox4.Text.Substring(7, 1) = "-" Then
                             TextBox4.Text = TextBox4.Text.Substring(0, 8) & ptoexp.PadLeft(7, "0")
