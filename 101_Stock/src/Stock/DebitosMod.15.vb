@@ -16,10 +16,11 @@ Partial Public Class DebitosMod
         Dim precioventaoferta As Decimal
         If TextBox9.Text <> "" Then
             ' A 13-character code starting with "20" is rewritten by CodigoBarra to its product
-            ' part, so the lookup below searches for that shorter code.
+            ' part, and CodigoBarra validates that shorter code itself.
             If TextBox9.Text.Length = 13 Then
                 If TextBox9.Text.Substring(0, 2) = "20" Then
                     CodigoBarra()
+                    Exit Sub
                 End If
             End If
             codProd = sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
@@ -217,12 +218,12 @@ Partial Public Class DebitosMod
                     ' NOR products take the seller's commission and leave the discount editable.
                     ' OFERTA products take the product's own commission and lock that field.
                     If TextBox19.Text.Trim = "NOR" Then
-                        TxtMoneda29.Text = porcen
                         TxtMoneda29.ReadOnly = False
                         TxtMoneda30.ReadOnly = False
                         comision = sentFuncion.TraeImporte("PORCENCOMI", "VENDEDOR", "NUMVENDEDOR", TextBox7.Text, Principal.EmpCodigo)
                         Dim coddescu As Long = sentFuncion.Validar_Tabla("CODDESCUENTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
                         porcen = sentFuncion.Validar_Tabla("PORCENTAJEDESCUENTO", "DESCUENTOPRODUCTO", "CODDESCUENTO", coddescu, Principal.EmpCodigo)
+                        TxtMoneda29.Text = porcen
                     Else
                         TxtMoneda29.ReadOnly = True
                         Dim codestado As Decimal = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
