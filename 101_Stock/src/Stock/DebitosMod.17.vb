@@ -435,10 +435,10 @@ Partial Public Class DebitosMod
         cantidadBuscar = cantidadBuscar.Replace(".", "")
         cantidadBuscar = cantidadBuscar.Replace(",", ".")
         ' NumeroSQL turns the normalized text into an invariant-culture number, or "1" if it does
-        ' not parse. A plain "0" is then replaced by 1 because this value is used as a divisor in
-        ' the price column.
+        ' not parse. A zero, also "0.00", is then replaced by 1 because this value is used as a
+        ' divisor in the price column.
         cantidadBuscar = NumeroSQL(cantidadBuscar, "1")
-        If cantidadBuscar = "0" Then
+        If Val(cantidadBuscar) = 0 Then
             cantidadBuscar = "1"
         End If
 
