@@ -321,6 +321,7 @@ Partial Public Class DebitosMod
         dr = sentVentas.Producto_Sucursal(codProducto, codSucursal)
 
         If Not dr.HasRows Then
+            dr.Close()
             Return 0
         Else
             dr.Read()
