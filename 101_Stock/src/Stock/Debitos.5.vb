@@ -308,8 +308,8 @@ Partial Public Class Debitos
                 Exit Sub
             Else
                 MakeTotalesCobranza2()
-                ' Rejects only when the installments add up to less than the document total.
-                If CType(TxtMoneda14.Text, Decimal) < CType(TxtMoneda12.Text, Decimal) Then
+                ' Rejects when the installments do not add up to the document total.
+                If CType(TxtMoneda14.Text, Decimal) <> CType(TxtMoneda12.Text, Decimal) Then
 
                     Mensaje("El importe total del Crédito debe coincidir con el importe total del Comprobante")
                     CargarFormaPago = 3
