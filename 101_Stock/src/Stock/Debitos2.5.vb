@@ -159,9 +159,8 @@ Partial Public Class Debitos2
             End If
 
             MakeTotalesCobranza2()
-            ' Only a shortfall is rejected. Instalments adding up to more than the document total
-            ' pass this check.
-            If CDec(TxtMoneda14.Text) < CDec(TxtMoneda12.Text) Then
+            ' Instalments that do not add up to the document total are rejected.
+            If CDec(TxtMoneda14.Text) <> CDec(TxtMoneda12.Text) Then
                 Mensaje("El importe total del Crédito debe coincidir con el importe total del Comprobante")
                 CargarFormaPago = 3
                 RadioButton2.Focus()
