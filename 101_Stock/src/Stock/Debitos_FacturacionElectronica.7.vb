@@ -160,9 +160,8 @@ Partial Public Class Debitos_FacturacionElectronica
                     MakeTotalesCobranza2()
                     Dim totalCredito As Decimal = Me.TxtMoneda14.Text
                     Dim totalComprobante As Decimal = Me.TxtMoneda12.Text
-                    ' Only a credit total below the document total is rejected; a larger one
-                    ' passes.
-                    If totalCredito < totalComprobante Then
+                    ' A credit total that differs from the document total is rejected.
+                    If totalCredito <> totalComprobante Then
                         Mensaje("El importe total del Crédito debe coincidir con el importe total del Comprobante")
                         CargarFormaPago = 3
                         RadioButton2.Focus()
