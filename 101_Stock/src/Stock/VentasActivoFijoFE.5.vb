@@ -116,9 +116,8 @@ Partial Public Class VentasActivoFijoFE
                     MakeTotalesCobranza2()
                     Dim importetotalcredito As Decimal = CDec(TxtMoneda14.Text)
                     Dim importeTotalGs As Decimal = CDec(TxtMoneda12.Text)
-                    ' A credit total below the document total blocks the save. A total above it is
-                    ' accepted.
-                    If importetotalcredito < importeTotalGs Then
+                    ' A credit total that differs from the document total blocks the save.
+                    If importetotalcredito <> importeTotalGs Then
                         Mensaje("El importe total del Crédito debe coincidir con el importe total del Comprobante")
                         CargarFormaPago = 3
                         RadioButton2.Focus()
