@@ -526,8 +526,7 @@ Partial Public Class Debitos2
 
         End If
         If IsDate(TextBox22.Text) Then
-            ' CDate throws if the document date in TextBox5 is not a valid date.
-            If CDate(TextBox22.Text) < CDate(TextBox5.Text) Then
+            If IsDate(TextBox5.Text) AndAlso CDate(TextBox22.Text) < CDate(TextBox5.Text) Then
                 Mensaje("Esta fecha no puede ser menor que la fecha del comprobante")
                 TextBox22.Focus()
             End If
