@@ -224,9 +224,9 @@ Partial Public Class Debitos_FacturacionElectronica
             RadioButton9.Checked = True
         End If
 
-        TextBox47.DataBindings.Add(New Binding("Text", dsMoverVentas, "TOTALEXENTA"))
-        TextBox48.DataBindings.Add(New Binding("Text", dsMoverVentas, "TOTALGRAVADA"))
-        TextBox49.DataBindings.Add(New Binding("Text", dsMoverVentas, "TOTALIVA"))
+        TextBox47.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.TOTALEXENTA"))
+        TextBox48.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.TOTALGRAVADA"))
+        TextBox49.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.TOTALIVA"))
 
         ' The amounts are shown with dots for thousands and a comma for decimals. Val only reads
         ' the dot form, so dots are removed and the comma becomes a dot. Example: "1.234,50"
