@@ -154,7 +154,7 @@ Partial Public Class Debitos_FacturacionElectronica
     Private Sub TxtWhatsapp_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtWhatsapp.KeyPress
         Dim Tecla As Short
         Tecla = Asc(e.KeyChar)
-        If Tecla <> 8 And txtTipoComprobante9.Text.Length = 1 Then e.Handled = True
+        If Tecla <> 8 And TxtWhatsapp.Text.Length = 1 Then e.Handled = True
         ' In this one-line If, the Else binds to the inner If, so only Enter moves focus. A "W"
         ' here or an "S" in txtTipoComprobante5 goes to txtTipoComprobante6, and anything else
         ' goes to txtTipoComprobante8.
