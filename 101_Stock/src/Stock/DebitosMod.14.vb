@@ -117,6 +117,7 @@ Partial Public Class DebitosMod
             Dim datos As New DataSet
             ' *** Orden en Prioridad ******
             TextBox14.DataBindings.Clear()
+            TextBox14.Tag = 0
 
             datos = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
             TextBox14.DataBindings.Add("tag", datos, "Table.CODPRIORIDAD")
