@@ -573,6 +573,8 @@ Partial Public Class DebitosMod
         reporteRemision.PrintOptions.PrinterName = nomImpresora
         ' One copy, not collated. Page 0 to 0 prints every page.
         reporteRemision.PrintToPrinter(1, False, 0, 0)
+        reporteRemision.Close()
+        reporteRemision.Dispose()
 
     End Sub
     Private Sub MakeTableRemision()
