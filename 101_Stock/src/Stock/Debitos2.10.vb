@@ -263,6 +263,16 @@ Partial Public Class Debitos2
                 TextBox2.Tag = 0
                 TextBox2.Text = ""
                 Label19.Text = ""
+                lblCorreo.Text = ""
+                Label56.Text = ""
+                Label57.Text = ""
+                TextBox17.Text = ""
+                TextBox27.Tag = 0
+                TextBox27.Text = ""
+                Label54.Text = ""
+                GroupBox14.Tag = "0"
+                RadioButton10.Checked = False
+                RadioButton9.Checked = True
             Else
                 TextBox2.Tag = Campo_clave_tablas
                 TextBox2.Text = sentFuncion.Descripcion_Tabla("NUMCLIENTE", "CLIENTES", "CODCLIENTE", Campo_clave_tablas, Principal.EmpCodigo)
