@@ -300,6 +300,16 @@ Partial Public Class Debitos_FacturacionElectronica
                     txtCliente.Tag = 0
                     txtCliente.Text = ""
                     Label19.Text = ""
+                    Label31.Text = ""
+                    Label56.Text = ""
+                    Label57.Text = ""
+                    TextBox17.Text = ""
+                    TextBox27.Tag = 0
+                    TextBox27.Text = ""
+                    Label54.Text = ""
+                    GroupBox14.Tag = "0"
+                    RadioButton10.Checked = False
+                    RadioButton9.Checked = True
                 Else
                     txtCliente.Tag = Campo_clave_tablas
                     txtCliente.Text = sentFuncion.Descripcion_Tabla("NUMCLIENTE", "CLIENTES", "CODCLIENTE", Campo_clave_tablas, EmpCodigo)
