@@ -459,8 +459,7 @@ Partial Public Class DebitosProveedores
         Me.TxtMoneda14.TxtMonedaDecimales = candecimales
         ' This field always shows whole numbers, whatever the currency.
         Me.TxtMoneda16.TxtMonedaDecimales = 0
-        ' TxtMoneda25 receives the count through TxtMonedaBase, not TxtMonedaDecimales.
-        Me.TxtMoneda25.TxtMonedaBase = candecimales
+        Me.TxtMoneda25.TxtMonedaDecimales = candecimales
     End Sub
 
     ''' <summary>
