@@ -304,6 +304,7 @@ Partial Public Class DebitosProveedores
         MakeDataStyleCobranza()
         DgCuotas.DataSource = myDataSet2.tables("detcobranza")
         MakeTotalesCobranza()
+        Return True
     End Function
 
     ''' <summary>
