@@ -87,9 +87,10 @@ Partial Public Class DebitosProveedores
 
 
         If textfocus2.Text = "linea" Then
-            agregarNuevaCuota()
-            textfocus2.Text = "agregarcuotas()"
-            textfocus2.Focus()
+            If agregarNuevaCuota() Then
+                textfocus2.Text = "agregarcuotas()"
+                textfocus2.Focus()
+            End If
 
         End If
         If textfocus2.Text = "agregarcuotas()" Then
