@@ -205,7 +205,7 @@ Partial Public Class DebitosProveedores
                 TxtMoneda6.Focus()
                 Exit Sub
             End If
-            If (TextBox22.Text.Length > 0) Then
+            If (TextBox22.Text.Length > 0) AndAlso IsDate(TextBox22.Text) Then
                 If cmdGrabar.Enabled Then
                     GeneraCuotas()
                 End If
