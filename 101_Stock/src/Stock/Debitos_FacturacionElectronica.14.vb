@@ -231,12 +231,12 @@ Partial Public Class Debitos_FacturacionElectronica
                 ' comes from the seller. "OFERTA" items take the commission from the product.
                 ' Other states leave comision as it was.
                 If TextBox19.Text.Trim = "NOR" Then
-                    TxtMoneda29.Text = porcen
                     TxtMoneda29.ReadOnly = False
                     TxtMoneda30.ReadOnly = False
                     comision = sentFuncion.TraeImporte("PORCENCOMI", "VENDEDOR", "NUMVENDEDOR", TextBox7.Text, Principal.EmpCodigo)
                     Dim coddescu As Long = sentFuncion.Validar_Tabla("CODDESCUENTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
                     porcen = sentFuncion.Validar_Tabla("PORCENTAJEDESCUENTO", "DESCUENTOPRODUCTO", "CODDESCUENTO", coddescu, Principal.EmpCodigo)
+                    TxtMoneda29.Text = porcen
                 Else
                     TxtMoneda29.ReadOnly = True
                     Dim est As Decimal = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
