@@ -255,6 +255,7 @@ Partial Public Class Debitos2
         Try
             Dim sentDatos As New DataSet
             Me.TextBox14.DataBindings.Clear()
+            Me.TextBox14.Tag = 0
             sentDatos = sentVentas.OrdenPrioridad("CODPRIORIDAD", "NUMPRIORIDAD", "DESPRIORIDAD", "PRECIOPRIORIDAD", EmpCodigo)
             Me.TextBox14.DataBindings.Add(New System.Windows.Forms.Binding("tag", sentDatos, "Table.CODPRIORIDAD"))
         Catch ex As Exception
