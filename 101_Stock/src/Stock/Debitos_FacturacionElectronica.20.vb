@@ -586,6 +586,8 @@ Partial Public Class Debitos_FacturacionElectronica
         End If
         reporte.PrintOptions.PrinterName = nomImpresora
         reporte.PrintToPrinter(1, False, 0, 0)
+        reporte.Close()
+        reporte.Dispose()
 
     End Sub
 
@@ -616,6 +618,8 @@ Partial Public Class Debitos_FacturacionElectronica
         reporte.SetDataSource(varInforme.impFacturaNuevoFormatoContinuo_NUEVO(archivo, Principal.EmpCodigo, Principal.SucCodigo, TextBox1.Text, canDecimales, cantidadLineas))
         reporte.PrintOptions.PrinterName = nomImpresora
         reporte.PrintToPrinter(0, False, 0, 0)
+        reporte.Close()
+        reporte.Dispose()
 
     End Sub
 
