@@ -83,6 +83,8 @@ Partial Public Class Debitos_FacturacionElectronica
             reporte.PrintOptions.PrinterName = nomImpresora
             ' One copy, uncollated, and pages 0 to 0 prints the whole report.
             reporte.PrintToPrinter(1, False, 0, 0)
+            reporte.Close()
+            reporte.Dispose()
         End If
     End Sub
 
