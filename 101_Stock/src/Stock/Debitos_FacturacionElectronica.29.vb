@@ -269,14 +269,14 @@ Partial Public Class Debitos_FacturacionElectronica
         _Total += Val(cChocoG) * Val(TxtMoneda143.Text.Replace(".", "").Replace(",", "."))
         _Total += Val(cCocidoG) * Val(TxtMoneda144.Text.Replace(".", "").Replace(",", "."))
         _Total += Val(cLecheG) * Val(TxtMoneda142.Text.Replace(".", "").Replace(",", "."))
-        ' These quantities are read from the boxes with only the dots removed. Val stops at the
-        ' comma, so "12,5" counts as 12.
-        _Total += Val(TxtMoneda62.Text.Replace(".", "")) * Val(TxtMoneda147.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda66.Text.Replace(".", "")) * Val(TxtMoneda149.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda67.Text.Replace(".", "")) * Val(TxtMoneda146.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda68.Text.Replace(".", "")) * Val(TxtMoneda148.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda69.Text.Replace(".", "")) * Val(TxtMoneda150.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda151.Text.Replace(".", "")) * Val(TxtMoneda152.Text.Replace(".", "").Replace(",", "."))
+        ' These quantities lose their dots and have the decimal comma turned into a dot, so
+        ' "12,5" counts as 12.5.
+        _Total += Val(TxtMoneda62.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda147.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda66.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda149.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda67.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda146.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda68.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda148.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda69.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda150.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda151.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda152.Text.Replace(".", "").Replace(",", "."))
         _Total += Val(cCafeNAg) * Val(TxtMoneda155.Text.Replace(".", "").Replace(",", "."))
         _Total += Val(cCafeGAg) * Val(TxtMoneda155.Text.Replace(".", "").Replace(",", "."))
         _Total += Val(cLecheAg) * Val(TxtMoneda157.Text.Replace(".", "").Replace(",", "."))
