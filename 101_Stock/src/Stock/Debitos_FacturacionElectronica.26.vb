@@ -204,8 +204,8 @@ Partial Public Class Debitos_FacturacionElectronica
             For i = 0 To detVentas.Rows.Count - 1
                 If detVentas.Rows(i).Item(10) = Cod Then
                     detVentas.Rows.RemoveAt(i)
-                    ' Column 0 is renumbered for every remaining row, starting from the current
-                    ' Me.Y plus one; Me.Y is not reset in this method.
+                    ' Column 0 is renumbered for every remaining row, starting from 1.
+                    Me.Y = 0
                     For z = 0 To detVentas.Rows.Count - 1
                         Me.Y = Me.Y + 1
                         detVentas.Rows(z).Item(0) = Me.Y
