@@ -142,6 +142,7 @@ Partial Public Class Debitos_FacturacionElectronica
 
 
         If Not dr.HasRows Then
+            dr.Close()
             Return 0
         Else
             dr.Read()
