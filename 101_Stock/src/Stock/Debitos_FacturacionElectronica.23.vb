@@ -654,7 +654,7 @@ Partial Public Class Debitos_FacturacionElectronica
             Case Keys.Down
                 TxtMoneda154.Focus()
             Case Keys.Up
-                TxtMoneda50.Focus()
+                TxtMoneda41.Focus()
             Case Else
         End Select
     End Sub
