@@ -74,7 +74,7 @@ Partial Public Class ControlCargaInventario
     ''' <summary>
     ''' Reads ElriVo.xml from the folder of the executing assembly. Only "add" entries under
     ''' configuration/Usuario with this form's keys are used. A value of "1" maximises the window;
-    ''' any other value restores it. The colour values go through Color.FromName. A missing file or
+    ''' any other value restores it. The colour values go through AColor. A missing file or
     ''' missing elements throw here, and nothing in this method catches them.
     ''' </summary>
     Sub Configuraciones()
@@ -96,10 +96,10 @@ Partial Public Class ControlCargaInventario
                     End If
                 End If
                 If Nodo.Attributes.GetNamedItem("key").Value = "ControlCargaInventarioColor1" Then
-                    Me.TopLeftColor.Color = Drawing.Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(Nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If Nodo.Attributes.GetNamedItem("key").Value = "ControlCargaInventarioColor2" Then
-                    Me.BottomRightColor.Color = Drawing.Color.FromName(Nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(Nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
