@@ -407,7 +407,7 @@ Partial Public Class ControlCargaExtraMuro
 
         End If
         If tecla = Asc("*") Then
-            Mensaje(Me.Fecha2.Mensaje, Nothing)
+            Mensaje(Me.Fecha1.Mensaje, Nothing)
         End If
     End Sub
 
@@ -419,7 +419,7 @@ Partial Public Class ControlCargaExtraMuro
 
         End If
         If tecla = Asc("*") Then
-            Mensaje(Me.Fecha1.Mensaje, Nothing)
+            Mensaje(Me.Fecha2.Mensaje, Nothing)
         End If
     End Sub
 
