@@ -41,8 +41,8 @@ Partial Public Class ControlCargaExtraMuro
     ''' <summary>
     ''' Reads ElriVo.xml from the executable's folder. Entries under configuration/Usuario are
     ''' matched by this form's Name. The bare name holds "1" for maximized, and Name &amp; "Color1"
-    ''' and Name &amp; "Color2" hold colour names for Color.FromName. Keys that are absent leave the
-    ''' designer defaults in place.
+    ''' and Name &amp; "Color2" hold colour names, a custom colour's as its hex ARGB value, for
+    ''' AColor. Keys that are absent leave the designer defaults in place.
     ''' </summary>
     Private Sub Configuraciones()
         Dim FilePath As String
@@ -69,10 +69,10 @@ Partial Public Class ControlCargaExtraMuro
                     End If
                 End If
                 If Xnodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = Drawing.Color.FromName((Xnodo.Attributes.GetNamedItem("value").Value.ToString))
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor((Xnodo.Attributes.GetNamedItem("value").Value.ToString))
                 End If
                 If Xnodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    Me.BottomRightColor.Color = Drawing.Color.FromName((Xnodo.Attributes.GetNamedItem("value").Value.ToString))
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor((Xnodo.Attributes.GetNamedItem("value").Value.ToString))
                 End If
 
             End If
