@@ -731,7 +731,7 @@ Partial Public Class GeneracionComision
             End If
         End If
         If KeyAscii = 42 Then
-            Principal.Mensaje(Fecha1.Mensaje)
+            Principal.Mensaje(Fecha2.Mensaje)
         End If
 
     End Sub
