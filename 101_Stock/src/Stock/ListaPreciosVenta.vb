@@ -790,7 +790,7 @@ Partial Public Class ListaPreciosVenta
         Dim KeyAscii As Short = Asc(e.KeyChar)
         If KeyAscii = 13 Then Me.FlatComboBox3.Focus()
         If KeyAscii = 42 Then
-            Mensaje(Fecha1.Mensaje)
+            Mensaje(Fecha2.Mensaje)
         End If
     End Sub
     Private Sub TextBox15_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox15.TextChanged
