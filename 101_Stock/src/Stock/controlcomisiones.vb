@@ -1821,7 +1821,7 @@ Partial Public Class controlcomisiones
             Me.Fecha1.Focus()
         End If
         If keyascii = 42 Then
-            Principal.Mensaje(Fecha1.Mensaje, Nothing)
+            Principal.Mensaje(Fecha2.Mensaje, Nothing)
         End If
     End Sub
 
