@@ -716,7 +716,7 @@ Partial Public Class MantenimientoPromocion
         ' Enter on the "to" date saves the promotion row directly.
         If Keyascii = 13 Then GrabarPrecio()
         If Keyascii = 42 Then
-            Mensaje(Fecha1.Mensaje)
+            Mensaje(Fecha2.Mensaje)
         End If
 
     End Sub
@@ -791,7 +791,7 @@ Partial Public Class MantenimientoPromocion
 
         If Keyascii = 13 Then Fecha4.Focus()
         If Keyascii = 42 Then
-            Mensaje(Fecha1.Mensaje)
+            Mensaje(Fecha3.Mensaje)
         End If
 
     End Sub
@@ -803,7 +803,7 @@ Partial Public Class MantenimientoPromocion
         ' copy.
         If Keyascii = 13 Then Button1.Focus()
         If Keyascii = 42 Then
-            Mensaje(Fecha1.Mensaje)
+            Mensaje(Fecha4.Mensaje)
         End If
 
     End Sub
