@@ -208,14 +208,14 @@ Partial Public Class Debitos2
         _Total += Val(cCocidoG) * Val(TxtMoneda144.Text.Replace(".", "").Replace(",", "."))
         _Total += Val(cLecheG) * Val(TxtMoneda142.Text.Replace(".", "").Replace(",", "."))
 
-        ' These quantity boxes only lose their dots. Any comma stays in place, so Val stops there
-        ' and "2,5" counts as 2.
-        _Total += Val(TxtMoneda62.Text.Replace(".", "")) * Val(TxtMoneda147.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda66.Text.Replace(".", "")) * Val(TxtMoneda149.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda67.Text.Replace(".", "")) * Val(TxtMoneda146.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda68.Text.Replace(".", "")) * Val(TxtMoneda148.Text.Replace(".", "").Replace(",", ".")) 'Agregado 04.07.16
-        _Total += Val(TxtMoneda69.Text.Replace(".", "")) * Val(TxtMoneda150.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda151.Text.Replace(".", "")) * Val(TxtMoneda152.Text.Replace(".", "").Replace(",", "."))
+        ' These quantity boxes lose their dots and have the decimal comma turned into a dot, so
+        ' "2,5" counts as 2.5.
+        _Total += Val(TxtMoneda62.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda147.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda66.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda149.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda67.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda146.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda68.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda148.Text.Replace(".", "").Replace(",", ".")) 'Agregado 04.07.16
+        _Total += Val(TxtMoneda69.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda150.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda151.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda152.Text.Replace(".", "").Replace(",", "."))
         _Total += Val(cCafeNAg) * Val(TxtMoneda155.Text.Replace(".", "").Replace(",", "."))
         _Total += Val(cCafeGAg) * Val(TxtMoneda155.Text.Replace(".", "").Replace(",", "."))
         _Total += Val(cLecheAg) * Val(TxtMoneda157.Text.Replace(".", "").Replace(",", "."))
