@@ -223,14 +223,14 @@ Partial Public Class Debitos2
         _Total += Val(cCocidoG) * Val(Me.TxtMoneda144.Text.Replace(".", "").Replace(",", "."))
         _Total += Val(cLecheG) * Val(Me.TxtMoneda142.Text.Replace(".", "").Replace(",", "."))
 
-        ' Counts in these boxes only have their dots removed. "1.250" becomes 1250, but any digits
-        ' after a comma are dropped, because Val stops at the comma.
-        _Total += Val(Me.TxtMoneda62.Text.Replace(".", "")) * Val(Me.TxtMoneda147.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(Me.TxtMoneda66.Text.Replace(".", "")) * Val(Me.TxtMoneda149.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(Me.TxtMoneda67.Text.Replace(".", "")) * Val(Me.TxtMoneda146.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(Me.TxtMoneda68.Text.Replace(".", "")) * Val(Me.TxtMoneda148.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(Me.TxtMoneda69.Text.Replace(".", "")) * Val(Me.TxtMoneda150.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(Me.TxtMoneda151.Text.Replace(".", "")) * Val(Me.TxtMoneda152.Text.Replace(".", "").Replace(",", "."))
+        ' Counts in these boxes have their dots removed and the decimal comma turned into a dot.
+        ' "1.250" becomes 1250 and "2,5" becomes 2.5.
+        _Total += Val(Me.TxtMoneda62.Text.Replace(".", "").Replace(",", ".")) * Val(Me.TxtMoneda147.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(Me.TxtMoneda66.Text.Replace(".", "").Replace(",", ".")) * Val(Me.TxtMoneda149.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(Me.TxtMoneda67.Text.Replace(".", "").Replace(",", ".")) * Val(Me.TxtMoneda146.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(Me.TxtMoneda68.Text.Replace(".", "").Replace(",", ".")) * Val(Me.TxtMoneda148.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(Me.TxtMoneda69.Text.Replace(".", "").Replace(",", ".")) * Val(Me.TxtMoneda150.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(Me.TxtMoneda151.Text.Replace(".", "").Replace(",", ".")) * Val(Me.TxtMoneda152.Text.Replace(".", "").Replace(",", "."))
 
         ' The gram lines for codes 8, 9 and 7 add no term to _Total. Only cup counts and the unit
         ' boxes are summed.
