@@ -484,6 +484,7 @@ Partial Public Class Debitos2
             ' The order slip needs the PED voucher type; its printer is configured per machine,
             ' company and branch.
             comp = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", "PED", EmpCodigo)
+            nomImpresora = ""
             If comp = 0 Then
                 Mensaje("Debe tener el tipo de comprobante PED - PEDIDO asignado a una impresora y para su máquina...")
             Else
@@ -497,7 +498,7 @@ Partial Public Class Debitos2
                     Catch
                     Finally
                         ' The reader is closed even when reading fails; read errors are ignored
-                        ' and nomImpresora keeps whatever it held.
+                        ' and nomImpresora stays empty unless a row was read.
                         dr.Close()
                     End Try
                 Catch
