@@ -329,7 +329,7 @@ Partial Public Class Debitos2
             For l As Integer = 0 To dgMaquina.Rows.Count - 1
                 ' The comparison is late-bound between the row item and the cell value, so it
                 ' depends on how those two values convert to each other.
-                If dtMaq.Rows(i).Item("Cod") = dgMaquina.Item(1, l).Value Then
+                If Not IsDBNull(dgMaquina.Item(1, l).Value) AndAlso dtMaq.Rows(i).Item("Cod") = dgMaquina.Item(1, l).Value Then
                     EstadoDetalle2 = 2 'True
                     ' Stored 1-based. For example, a match on dtMaq row 0 and grid row 3 gives
                     ' Linea_2 = 1 and Fil = 3.
