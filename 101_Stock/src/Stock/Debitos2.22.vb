@@ -129,7 +129,7 @@ Partial Public Class Debitos2
         'Column style for CORTADOCAN Column
         Col = New DataGridTextBoxColumn
         With Col
-            .MappingName = "CORTADOCAN"
+            .MappingName = "CORTADO"
             .HeaderText = "CAN  "
             .Width = 50
         End With
