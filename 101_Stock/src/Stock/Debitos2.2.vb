@@ -215,9 +215,9 @@ Partial Public Class Debitos2
             detVentas.Rows(Linea - 1).Item("CodProducto") = sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
             detVentas.Rows(Linea - 1).Item("CodMoneda") = sentFuncion.Validar_Tabla("CODMONEDA", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
             detVentas.Rows(Linea - 1).Item("LINEAPEDIDO") = lineaPedido
-            ' Edit state is reset so the next call appends. ultimaLinea keeps the index of the row
-            ' just edited.
-            ultimaLinea = Linea - 1
+            ' Edit state is reset so the next call appends. ultimaLinea keeps the 1-based line just
+            ' edited.
+            ultimaLinea = Linea
             Linea = 0
             EstadoDetalle = 0
         Else
