@@ -120,7 +120,7 @@ Partial Public Class Debitos2
             detVentas.Rows(Linea - 1).Item("CodProducto") = sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
             detVentas.Rows(Linea - 1).Item("CodMoneda") = sentFuncion.Validar_Tabla("CODMONEDA", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
             detVentas.Rows(Linea - 1).Item("LINEAPEDIDO") = lineaPedido
-            ultimaLinea = Linea - 1
+            ultimaLinea = Linea
             Linea = 0
             EstadoDetalle = 0
         Else
@@ -151,7 +151,7 @@ Partial Public Class Debitos2
             detVentas.Rows(n - 1).Item("CodProducto") = sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
             detVentas.Rows(n - 1).Item("CodMoneda") = sentFuncion.Validar_Tabla("CODMONEDA", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
             detVentas.Rows(n - 1).Item("LINEAPEDIDO") = lineaPedido
-            ' ultimaLinea holds the zero-based index of the last edited row, or 0 after an append.
+            ' ultimaLinea holds the 1-based line of the last edited row, or 0 after an append.
             ultimaLinea = 0
         End If
 
