@@ -170,12 +170,12 @@ Partial Public Class Debitos2
             dgDetalle.DataSource = Nothing
         End If
         limpiarDetalle()
-        ' ultimaLinea is only set while it is 0, so after the first add the cursor keeps returning
-        ' to that same row.
+        ' MakeDataSet leaves 0 after an append, which points the cursor at the last row, and the
+        ' 1-based line after an edit.
         If ultimaLinea = 0 Then
-            ultimaLinea = detVentas.Rows.Count - 1
+            ultimaLinea = detVentas.Rows.Count
         End If
-        Dim miDataGridCell As New DataGridCell(ultimaLinea, 0)
+        Dim miDataGridCell As New DataGridCell(ultimaLinea - 1, 0)
         dgDetalle.CurrentCell = miDataGridCell
     End Sub
     ''' <summary>
