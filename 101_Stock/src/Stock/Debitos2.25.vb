@@ -213,10 +213,10 @@ Partial Public Class Debitos2
             dgDetalle.DataSource = Nothing
         End If
         limpiarDetalle()
-        ' MakeDataSet_Debitos sets zero when it appends a row, so zero is read as the last row. An
-        ' update of the first row also leaves 0 and resolves the same way.
-        If ultimaLinea = 0 Then ultimaLinea = detVentas.Rows.Count - 1
-        Dim c As New DataGridCell(ultimaLinea, 0)
+        ' MakeDataSet_Debitos sets zero when it appends a row, so zero is read as the last row.
+        If ultimaLinea = 0 Then ultimaLinea = detVentas.Rows.Count
+        Dim c As New DataGridCell(ultimaLinea - 1, 0)
+        dgDetalle.CurrentCell = c
 
     End Sub
     Private Sub MakeDataSet_Debitos(ByVal CodProducto As String, ByVal cantidad As Decimal, ByVal _UltimoC As String,
@@ -350,9 +350,9 @@ Partial Public Class Debitos2
             detVentas.Rows(Linea - 1)("CodMoneda") = sentFuncion.Validar_Tabla("CODMONEDA", "PRODUCTOS", "CODPRODUCTO", CodProducto, Principal.EmpCodigo)
             detVentas.Rows(Linea - 1)("LINEAPEDIDO") = lineaPedido
 
-            ' ultimaLinea holds the 0-based index of the updated row. Linea and EstadoDetalle are
+            ' ultimaLinea holds the 1-based line of the updated row. Linea and EstadoDetalle are
             ' cleared so the next search starts fresh.
-            ultimaLinea = Linea - 1
+            ultimaLinea = Linea
             Linea = 0
             EstadoDetalle = 0
         Else
