@@ -204,9 +204,9 @@ Partial Public Class Debitos
         ' Each coffee total is the sum of its eight counter totals over all matching machines,
         ' stored as text. Product 8 goes to grNescafe, 9 to grBelen and 7 to grGrano, the codes
         ' used when debiting.
-        grNescafe = Val(Gr8) + Val(Gr8S) + Val(Gr8C) + Val(Gr8CS) + Val(Gr8CL) + Val(Gr8CLS) + Val(Gr8CLB) + Val(Gr8CLBS)
-        grBelen = Val(Gr9) + Val(Gr9S) + Val(Gr9C) + Val(Gr9CS) + Val(Gr9CL) + Val(Gr9CLS) + Val(Gr9CLB) + Val(Gr9CLBS)
-        grGrano = Val(Gr7) + Val(Gr7S) + Val(Gr7C) + Val(Gr7CS) + Val(Gr7CL) + Val(Gr7CLS) + Val(Gr7CLB) + Val(Gr7CLBS)
+        grNescafe = CDbl(Gr8) + CDbl(Gr8S) + CDbl(Gr8C) + CDbl(Gr8CS) + CDbl(Gr8CL) + CDbl(Gr8CLS) + CDbl(Gr8CLB) + CDbl(Gr8CLBS)
+        grBelen = CDbl(Gr9) + CDbl(Gr9S) + CDbl(Gr9C) + CDbl(Gr9CS) + CDbl(Gr9CL) + CDbl(Gr9CLS) + CDbl(Gr9CLB) + CDbl(Gr9CLBS)
+        grGrano = CDbl(Gr7) + CDbl(Gr7S) + CDbl(Gr7C) + CDbl(Gr7CS) + CDbl(Gr7CL) + CDbl(Gr7CLS) + CDbl(Gr7CLB) + CDbl(Gr7CLBS)
     End Sub
 End Class
 End Namespace
