@@ -159,7 +159,7 @@ Partial Public Class DebitosMod
             detVentas.Rows(Me.Linea - 1)("CodProducto") = sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
             detVentas.Rows(Me.Linea - 1)("CodMoneda") = sentFuncion.Validar_Tabla("CODMONEDA", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo)
             detVentas.Rows(Me.Linea - 1)("LINEAPEDIDO") = lineaPedido
-            ultimaLinea = Me.Linea - 1
+            ultimaLinea = Me.Linea
             Me.Linea = 0
             EstadoDetalle = 0
         Else
