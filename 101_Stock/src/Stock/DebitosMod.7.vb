@@ -199,9 +199,9 @@ Partial Public Class DebitosMod
         ' moves to the last row only while ultimaLinea is still 0. Once it is set to a nonzero
         ' value, it stays there.
         If Me.ultimaLinea = Nothing Or Me.ultimaLinea = 0 Then
-            Me.ultimaLinea = detVentas.Rows.Count - 1
+            Me.ultimaLinea = detVentas.Rows.Count
         End If
-        Dim dC As New DataGridCell(Me.ultimaLinea, 0)
+        Dim dC As New DataGridCell(Me.ultimaLinea - 1, 0)
         dgDetalle.CurrentCell = dC
 
     End Sub
