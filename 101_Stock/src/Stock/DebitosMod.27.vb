@@ -218,8 +218,9 @@ Partial Public Class DebitosMod
         limpiarDetalle()
         ' A value of 0 means the last call appended a row, so the index falls back to the last
         ' row.
-        If ultimaLinea = 0 Then ultimaLinea = detVentas.Rows.Count - 1
-        Dim xx As New DataGridCell(ultimaLinea, 0)
+        If ultimaLinea = 0 Then ultimaLinea = detVentas.Rows.Count
+        Dim xx As New DataGridCell(ultimaLinea - 1, 0)
+        dgDetalle.CurrentCell = xx
 
 
     End Sub
@@ -348,10 +349,9 @@ Partial Public Class DebitosMod
                                                                     CodProducto, _
                                                                     Principal.EmpCodigo)
             detVentas.Rows(Linea - 1).Item("LINEAPEDIDO") = lineaPedido
-            ' ultimaLinea keeps the 0-based index of the updated row. The new-row branch sets it
-            ' to 0, which agregarDetalle_Debito reads as "use the last row". Updating the first
-            ' row also leaves 0.
-            ultimaLinea = Linea - 1
+            ' ultimaLinea keeps the 1-based line of the updated row. The new-row branch sets it
+            ' to 0, which agregarDetalle_Debito reads as "use the last row".
+            ultimaLinea = Linea
             ' These are cleared so the next call starts from the not-found state even if its table
             ' is empty.
             Linea = 0
