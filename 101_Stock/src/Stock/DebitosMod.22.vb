@@ -222,6 +222,7 @@ Partial Public Class DebitosMod
         TxtMoneda52.TxtMonedaDecimales = Principal.CANDECIMALESIMPORTE
 
         ' AddHandler runs on each call to this method.
+        RemoveHandler Me.KeyDown, AddressOf Opciones
         AddHandler Me.KeyDown, AddressOf Opciones
     End Sub
 
