@@ -384,15 +384,16 @@ Partial Public Class DebitosMod
         TextBox25.Text = ""
     End Sub
     ''' <summary>
-    ''' The text of textfocus2 acts as a step marker. After "linea" it is set to "agregarcuotas()",
-    ''' so the second test also passes in the same call, and a new instalment is followed at once by
-    ''' agregarcuotas.
+    ''' The text of textfocus2 acts as a step marker. After "linea" and an added instalment it is
+    ''' set to "agregarcuotas()", so the second test also passes in the same call, and a new
+    ''' instalment is followed at once by agregarcuotas. A refused one keeps its typed fields.
     ''' </summary>
     Private Sub textfocus2_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles textfocus2.GotFocus
         If textfocus2.Text = "linea" Then
-            agregarNuevaCuota()
-            textfocus2.Text = "agregarcuotas()"
-            textfocus2.Focus()
+            If agregarNuevaCuota() Then
+                textfocus2.Text = "agregarcuotas()"
+                textfocus2.Focus()
+            End If
         End If
         If textfocus2.Text = "agregarcuotas()" Then
             agregarcuotas()
