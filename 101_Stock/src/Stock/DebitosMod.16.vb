@@ -84,6 +84,7 @@ Partial Public Class DebitosMod
             MakeDataStyleCobranza()
             DgCuotas.DataSource = myDataSet2.tables("detCobranza")
             MakeTotalesCobranza()
+            Return True
         End If
 
     End Function
@@ -305,6 +306,7 @@ Partial Public Class DebitosMod
             MakeDataStyleCobranza()
             ' A DataSet created only with a name has no tables, so the grid is left with no data.
             myDataSet2 = New DataSet("detCobranza")
+            MakeTableFpago()
             DgCuotas.DataSource = myDataSet2.tables("detCobranza")
         End If
         EstadoDetalle2 = 0
@@ -428,6 +430,7 @@ Partial Public Class DebitosMod
             TextBox5.Text = CDate(TextBox5.Text)
         Else
             Mensaje("La fecha introducida no es válida")
+            TextBox5.Focus()
         End If
 
 
