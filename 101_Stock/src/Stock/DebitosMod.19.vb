@@ -596,6 +596,7 @@ Partial Public Class DebitosMod
             ' The order prints only if a PED document type exists. The printer then comes from the
             ' row returned for this machine, company and branch.
             codTipoComprobante = sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", "PED", EmpCodigo)
+            nomImpresora = ""
             If codTipoComprobante = 0 Then
                 Mensaje("Debe tener el tipo de comprobante PED - PEDIDO asignado a una impresora y para su máquina...")
             Else
@@ -608,15 +609,17 @@ Partial Public Class DebitosMod
                             nomImpresora = dr("impresora")
                         End While
                     Catch
+                        Throw
                     Finally
                         dr.Close()
                     End Try
-                Catch
+                Catch ex As Exception
+                    nomImpresora = ""
+                    Mensaje(ex.Message)
                 End Try
             End If
 
-            ' nomImpresora is not cleared in this method. When no row is read, or the lookup
-            ' throws, it keeps the value it held before.
+            ' nomImpresora is cleared before the lookup, so if no row was read it is empty.
             If nomImpresora = "" Then
                 Mensaje("No ha seleccionado una impresora")
             Else
