@@ -276,7 +276,7 @@ Partial Public Class DebitosMod
         For Fila = 0 To dtMaq.Rows.Count - 1
             If EstadoDetalle2 = 2 Then Exit For
             For i = 0 To dgMaquina.Rows.Count - 1
-                If dtMaq.Rows(Fila).Item("Cod") = dgMaquina.Item(1, i).Value Then
+                If Not IsDBNull(dgMaquina.Item(1, i).Value) AndAlso dtMaq.Rows(Fila).Item("Cod") = dgMaquina.Item(1, i).Value Then
                     EstadoDetalle2 = 2
                     Linea_2 = Fila + 1
                     val2 = i
