@@ -285,15 +285,15 @@ Partial Public Class DebitosMod
         _Total += Val(cCocidoG) * Val(TxtMoneda144.Text.Replace(".", "").Replace(",", "."))
         _Total += Val(cLecheG) * Val(TxtMoneda142.Text.Replace(".", "").Replace(",", "."))
 
-        ' These counts only lose their "."; a "," is left in place, so Val stops there and "2,5"
-        ' counts as 2.
-        _Total += Val(TxtMoneda67.Text.Replace(".", "")) * Val(TxtMoneda146.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda62.Text.Replace(".", "")) * Val(TxtMoneda147.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda68.Text.Replace(".", "")) * Val(TxtMoneda148.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda66.Text.Replace(".", "")) * Val(TxtMoneda149.Text.Replace(".", "").Replace(",", "."))
-        _Total += Val(TxtMoneda69.Text.Replace(".", "")) * Val(TxtMoneda150.Text.Replace(".", "").Replace(",", "."))
+        ' These counts lose their "." and have the decimal "," turned into ".", so "2,5" counts
+        ' as 2.5.
+        _Total += Val(TxtMoneda67.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda146.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda62.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda147.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda68.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda148.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda66.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda149.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda69.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda150.Text.Replace(".", "").Replace(",", "."))
 
-        _Total += Val(TxtMoneda151.Text.Replace(".", "")) * Val(TxtMoneda152.Text.Replace(".", "").Replace(",", "."))
+        _Total += Val(TxtMoneda151.Text.Replace(".", "").Replace(",", ".")) * Val(TxtMoneda152.Text.Replace(".", "").Replace(",", "."))
 
         'Agregando aguita
         _Total += Val(cCafeNAg) * Val(TxtMoneda155.Text.Replace(".", "").Replace(",", "."))
