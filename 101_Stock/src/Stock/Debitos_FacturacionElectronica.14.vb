@@ -396,9 +396,10 @@ Partial Public Class Debitos_FacturacionElectronica
         ' The text works as a step marker. Setting it to "agregarcuotas()" lets the second check
         ' run in the same call, right after the new installment is added.
         If textfocus2.Text = "linea" Then
-            agregarNuevaCuota()
-            textfocus2.Text = "agregarcuotas()"
-            textfocus2.Focus()
+            If agregarNuevaCuota() Then
+                textfocus2.Text = "agregarcuotas()"
+                textfocus2.Focus()
+            End If
         End If
 
         If textfocus2.Text = "agregarcuotas()" Then
