@@ -11,10 +11,11 @@ Partial Public Class Debitos_FacturacionElectronica
         If TextBox9.Text <> "" Then
             If TextBox9.Text.Length = 13 Then
                 ' A 13-character code starting with "20" is a weighed-item label. CodigoBarra
-                ' rewrites TextBox9 to the 5-character item code and re-runs this handler, so the
-                ' lookup below then uses that short code.
+                ' rewrites TextBox9 to the 5-character item code and re-runs this handler, which
+                ' validates that short code itself.
                 If TextBox9.Text.Substring(0, 2) = "20" Then
                     CodigoBarra()
+                    Exit Sub
                 End If
             End If
 
