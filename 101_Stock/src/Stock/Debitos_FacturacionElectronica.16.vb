@@ -495,6 +495,8 @@ Partial Public Class Debitos_FacturacionElectronica
         oRpt.PrintOptions.PrinterName = nomImpresora
         ' One copy, uncollated. Start and end page 0 print every page.
         oRpt.PrintToPrinter(1, False, 0, 0)
+        oRpt.Close()
+        oRpt.Dispose()
 
 
     End Sub
