@@ -267,7 +267,7 @@ Partial Public Class Debitos_FacturacionElectronica
         For y As Integer = 0 To dtMaq.Rows.Count - 1
             If EstadoDetalle2 = TipoEdicion.Duplicado Then Exit For
             For i As Integer = 0 To dgMaquina.Rows.Count - 1
-                If dtMaq.Rows(y).Item("Cod") = dgMaquina.Item(1, i).Value Then
+                If Not IsDBNull(dgMaquina.Item(1, i).Value) AndAlso dtMaq.Rows(y).Item("Cod") = dgMaquina.Item(1, i).Value Then
                     EstadoDetalle2 = TipoEdicion.Duplicado
                     ' Linea_2 is 1-based and every use subtracts one. A match on dtMaq row 0
                     ' stores 1 and updates row 0.
