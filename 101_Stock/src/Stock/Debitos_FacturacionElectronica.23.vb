@@ -84,7 +84,7 @@ Partial Public Class Debitos_FacturacionElectronica
         TableStyle.GridColumnStyles.Add(TextCol)
 
         TextCol = New DataGridTextBoxColumn
-        TextCol.MappingName = "CORTADOCAN"
+        TextCol.MappingName = "CORTADO"
         TextCol.HeaderText = "CAN  "
         TextCol.Width = 50
         TableStyle.GridColumnStyles.Add(TextCol)
