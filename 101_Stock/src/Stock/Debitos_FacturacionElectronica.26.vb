@@ -231,10 +231,10 @@ Partial Public Class Debitos_FacturacionElectronica
                 dgDetalle.DataSource = Nothing
             End If
             limpiarDetalle()
-            ' After an update, ultimaLinea holds the edited row's index. The add path leaves 0, so
-            ' it is replaced here with the index of the last row.
-            If ultimaLinea = 0 Then ultimaLinea = detVentas.Rows.Count - 1
-            Dim _CurCell = New DataGridCell(ultimaLinea, 0)
+            ' After an update, ultimaLinea holds the edited row's 1-based line. The add path leaves
+            ' 0, so it is replaced here with the last line.
+            If ultimaLinea = 0 Then ultimaLinea = detVentas.Rows.Count
+            Dim _CurCell = New DataGridCell(ultimaLinea - 1, 0)
             dgDetalle.CurrentCell = _CurCell
         End If
     End Sub
@@ -359,7 +359,7 @@ Partial Public Class Debitos_FacturacionElectronica
             detVentas.Rows(Me.Linea - 1).Item("CodProducto") = CodProducto
             detVentas.Rows(Me.Linea - 1).Item("CodMoneda") = Validar_Tabla("CODMONEDA", "PRODUCTOS", "CODPRODUCTO", CodProducto, EmpCodigo)
             detVentas.Rows(Me.Linea - 1).Item("LINEAPEDIDO") = lineaPedido
-            ultimaLinea = Me.Linea - 1
+            ultimaLinea = Me.Linea
             Me.Linea = 0
             ' Reset here so the next call depends only on its own search result.
             EstadoDetalle = 0
