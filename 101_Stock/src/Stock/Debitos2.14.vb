@@ -91,7 +91,7 @@ Partial Public Class Debitos2
         DgCuotas.DataSource = myDataSet2.Tables("detCobranza")
         MakeTotalesCobranza()
 
-        Return Nothing
+        Return True
     End Function
 
     Private Function GeneraCuotas()
@@ -317,6 +317,7 @@ Partial Public Class Debitos2
             ' A DataSet named detCobranza holds no table with that name. Tables("detCobranza") is
             ' therefore Nothing, and the grid is left empty.
             myDataSet2 = New DataSet("detCobranza")
+            MakeTableFpago()
             DgCuotas.DataSource = myDataSet2.Tables("detCobranza")
         End If
         EstadoDetalle2 = 0
@@ -440,6 +441,7 @@ Partial Public Class Debitos2
             TextBox5.Text = CStr(CDate(TextBox5.Text))
         Else
             Mensaje("La fecha introducida no es válida")
+            TextBox5.Focus()
         End If
         If TextBox5.Text = "" Then
             Mensaje("La fecha del comprobante no puede quedar en blanco")
