@@ -447,9 +447,10 @@ Partial Public Class Debitos2
         ' The text acts as a step marker. After "linea" adds an instalment, the second check sees
         ' the new text in the same call, so both steps run in order.
         If textfocus2.Text = "linea" Then
-            agregarNuevaCuota()
-            textfocus2.Text = "agregarcuotas()"
-            textfocus2.Focus()
+            If agregarNuevaCuota() Then
+                textfocus2.Text = "agregarcuotas()"
+                textfocus2.Focus()
+            End If
         End If
 
         If textfocus2.Text = "agregarcuotas()" Then
