@@ -198,9 +198,10 @@ Partial Public Class DebitosMod
         ' A zero quantity adds nothing and leaves the grid as it is. The TxtMoneda3 and TxtMoneda4
         ' defaults above are still applied.
         If cantidad = 0 Then Exit Sub
-        ' Converts the display format to a point decimal, so "1.234,50" becomes "1234.50".
+        ' The price arrives in local format and leaves with the thousands dots removed and the
+        ' decimal comma turned into the current culture's decimal separator.
         Precio = Precio.Replace(".", "")
-        Precio = Precio.Replace(",", ".")
+        Precio = Precio.Replace(",", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
         MakeDataSet_Debitos(Cod, cantidad, _Ultimo, _Promedio, Precio, Porcencomi, 0)
 
         MakeDataStyle()
