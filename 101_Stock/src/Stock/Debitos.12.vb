@@ -490,6 +490,8 @@ Partial Public Class Debitos
         NombreRepor.PrintOptions.PrinterName = nomImpresora
         ' Prints one uncollated copy. Page bounds of 0 and 0 mean all pages.
         NombreRepor.PrintToPrinter(1, False, 0, 0)
+        NombreRepor.Close()
+        NombreRepor.Dispose()
 
 
     End Sub
