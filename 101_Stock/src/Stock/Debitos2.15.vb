@@ -445,6 +445,8 @@ Partial Public Class Debitos2
         ' printer: one copy, uncollated, and pages 0 to 0 meaning all pages.
         Repo.PrintOptions.PrinterName = nomImpresora
         Repo.PrintToPrinter(1, False, 0, 0)
+        Repo.Close()
+        Repo.Dispose()
 
 
     End Sub
