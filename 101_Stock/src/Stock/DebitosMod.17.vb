@@ -342,6 +342,8 @@ Partial Public Class DebitosMod
         informe_reporte.PrintOptions.PrinterName = nomImpresora
         ' One copy, not collated. Pages 0 to 0 tell Crystal Reports to print every page.
         informe_reporte.PrintToPrinter(1, False, 0, 0)
+        informe_reporte.Close()
+        informe_reporte.Dispose()
 
     End Sub
 
