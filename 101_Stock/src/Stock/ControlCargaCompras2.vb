@@ -481,6 +481,7 @@ Partial Public Class ControlCargaCompras2
             dt = funcion.Moneda_Cotizacion(EmpCodigo, TextBox19.Tag, Fecha2.FechaCadena).Tables("Table")
             TxtMoneda1.TextoSQL(dt.Rows(0).Item("COTIZACION1VENTA"))
         Catch ex As Exception
+            TxtMoneda1.Text = ""
         Finally
             ' OrElse keeps the numeric comparison with 0 from running on an empty string, which VB
             ' cannot convert to a number. A rate of zero is treated as missing.
