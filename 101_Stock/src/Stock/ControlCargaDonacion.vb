@@ -889,9 +889,9 @@ Partial Public Class ControlCargaDonacion
             _dt = funcion.Moneda_Cotizacion(EmpCodigo, TextBox19.Tag, Fecha2.FechaCadena).Tables("Table")
             TxtMoneda1.TextoSQL(_dt.Rows(0)("COTIZACION1VENTA"))
         Catch ex As Exception
-
+            TxtMoneda1.Text = ""
         Finally
-            ' Any failure above is swallowed. An empty or zero rate then only produces a warning,
+            ' A failure above empties the rate. An empty or zero rate then only produces a warning,
             ' and Validaciones still rejects an empty rate.
             If TxtMoneda1.Text = "" OrElse TxtMoneda1.Text = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " + Fecha2.FechaCadena + " , por favor ingrese una")
