@@ -137,11 +137,6 @@ Partial Public Class ConfigurarBalanza
         End Select
     End Sub
     Private Sub Procesar()
-        ' The controls belong to the UI thread, so the work runs there.
-        If Me.InvokeRequired Then
-            Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf Procesar))
-            Exit Sub
-        End If
 
         ' Destination is checked before origin, so its message and focus come first.
         If Me.FlatTextBox1.Text = "" Then
@@ -236,9 +231,8 @@ Partial Public Class ConfigurarBalanza
 
     End Sub
     Private Sub cmdProcesar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdProcesar.Click
-
-        Dim Thread As New Threading.Thread(AddressOf Procesar)
-        Thread.Start()
+        ' Procesar reads and writes the screen's controls, so it runs on the UI thread.
+        Procesar()
 
     End Sub
     Private Sub ConfigurarBalanza_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

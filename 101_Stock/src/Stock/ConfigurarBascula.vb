@@ -105,10 +105,6 @@ Partial Public Class ConfigurarBascula
     End Sub
 
     Private Sub Procesar()
-        If Me.InvokeRequired Then
-            Me.Invoke(New MethodInvoker(AddressOf Procesar))
-            Exit Sub
-        End If
         If Me.FlatTextBox1.Text = "" Then
             Mensaje("Seleccione carpeta de Origen", Nothing)
             Me.FlatTextBox1.Focus()
@@ -172,10 +168,8 @@ Partial Public Class ConfigurarBascula
     End Sub
 
     Private Sub cmdProcesar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdProcesar.Click
-        ' Procesar is started on a new thread and marshals itself back to the UI thread, so this
-        ' click returns at once and the handler never waits for the save.
-        Dim thGrabar As New System.Threading.Thread(AddressOf Procesar)
-        thGrabar.Start()
+        ' Procesar reads and writes the screen's controls, so it runs on the UI thread.
+        Procesar()
     End Sub
 #End Region
 
