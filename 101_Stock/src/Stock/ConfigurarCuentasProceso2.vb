@@ -392,11 +392,6 @@ Partial Public Class ConfigurarCuentasProceso2
             Call agregarDetalle()
             TextBox1.Focus()
         End If
-        If txtFocus.Text = "agregarNuevoDetalle()" Then
-            Call agregarNuevoDetalle()
-            TextBox1.Focus()
-
-        End If
         If txtFocus.Text = "nolimpiar" Then
             TextBox1.Focus()
         End If
@@ -606,10 +601,6 @@ Partial Public Class ConfigurarCuentasProceso2
         Label1.Text = ""
         Label6.Text = ""
 
-    End Sub
-    Sub agregarNuevoDetalle()
-        Call limpiarDetalle()
-        TextBox1.Focus()
     End Sub
     Private Sub btnEliminarLinea_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEliminarLinea.Click
         EliminarDetalle()

@@ -380,10 +380,6 @@ Partial Public Class ConfigurarCuentasProcesoProd
             agregarDetalle()
             TextBox1.Focus()
         End If
-        If txtFocus.Text = "agregarNuevoDetalle()" Then
-            agregarNuevoDetalle()
-            TextBox1.Focus()
-        End If
         If txtFocus.Text = "nolimpiar" Then
             TextBox1.Focus()
         End If
@@ -657,10 +653,6 @@ Partial Public Class ConfigurarCuentasProcesoProd
         Label8.Text = ""
     End Sub
 
-    Sub agregarNuevoDetalle()
-        Call limpiarDetalle()
-        TextBox1.Focus()
-    End Sub
     Private Sub btnEliminarLinea_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEliminarLinea.Click
         Call EliminarDetalle()
     End Sub

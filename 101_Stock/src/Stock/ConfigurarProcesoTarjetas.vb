@@ -506,10 +506,6 @@ Partial Public Class ConfigurarProcesoTarjetas
             Me.agregarDetalle()
             Me.TxtMoneda1.Focus()
         End If
-        If txtFocus.Text = "agregarNuevoDetalle()" Then
-            Me.agregarNuevoDetalle()
-            Me.TxtMoneda1.Focus()
-        End If
         If txtFocus.Text = "nolimpiar" Then
             Me.TxtMoneda1.Focus()
         End If
@@ -972,11 +968,6 @@ Partial Public Class ConfigurarProcesoTarjetas
             Me.Label12.Tag = 0
             Me.Label12.Text = ""
         End If
-    End Sub
-
-    Public Sub agregarNuevoDetalle()
-        Me.limpiarDetalle()
-        Me.TxtMoneda1.Focus()
     End Sub
 
     Private Sub btnEliminarLinea_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEliminarLinea.Click
