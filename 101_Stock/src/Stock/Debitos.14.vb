@@ -630,8 +630,6 @@ Partial Public Class Debitos
                         Do While dr.Read()
                             nomImpresora = dr("impresora")
                         Loop
-                    Catch
-                        Throw
                     Finally
                         ' The reader is closed even when a read fails.
                         dr.Close()

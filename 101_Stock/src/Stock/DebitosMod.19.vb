@@ -608,8 +608,6 @@ Partial Public Class DebitosMod
                         While dr.Read
                             nomImpresora = dr("impresora")
                         End While
-                    Catch
-                        Throw
                     Finally
                         dr.Close()
                     End Try

@@ -44,9 +44,6 @@ Partial Public Class Debitos_FacturacionElectronica
                             'Actualizamos el Numero del Comprobante
                             nomImpresora = dr("impresora")
                         End While
-                    Catch ex As Exception
-                        nomImpresora = ""
-                        Mensaje(ex.Message)
                     Finally
                         ': cerramos la conexion
                         dr.Close()
