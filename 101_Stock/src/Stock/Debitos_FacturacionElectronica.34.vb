@@ -87,6 +87,7 @@ Partial Public Class Debitos_FacturacionElectronica
             If txtcodigomora.Tag = 0 Then
                 ' Single quotes are doubled so the typed text stays inside the SQL string literal.
                 txtcodigomora.Tag = funcion.ExecuteScalar("SELECT ISNULL(CODPRODUCTO,0) FROM PRODUCTOS WHERE CODIGOBARRA = '" & txtcodigomora.Text.Trim.Replace("'", "''") & "'")
+            End If
                 If txtcodigomora.Tag = 0 Then
                     ' "Not found" is shown only while focus is still inside the late-fee panel.
                     ' Leaving the panel does not raise the message.
@@ -110,7 +111,6 @@ Partial Public Class Debitos_FacturacionElectronica
                     Dim _DESPRODUCTOMORA As String = funcion.ExecuteScalar("SELECT DESPRODUCTO FROM PRODUCTOS WHERE CODPRODUCTO = " & txtcodigomora.Tag)
                     txtdescripcionmora.Text = _DESPRODUCTOMORA
                 End If
-            End If
             _precio = funcion.ExecuteScalar("SELECT TOP 1 PRECIOVENTA FROM PRECIO WHERE CODPRODUCTO = " & txtcodigomora.Tag)
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -133,8 +133,9 @@ Partial Public Class Debitos_FacturacionElectronica
         Dim _resultaIVA10 As Double
 
         _valor1 = _totalsinIva
-        ' The tax shown is the rounded net amount divided by 10, for example 100000 gives 10000.
-        _resultaIVA10 = Math.Round(_valor1 / 10, 0)
+        ' The tax shown is the rounded net amount divided by 10 for class "10" (100000 gives 10000),
+        ' by 20 for class "5", and 0 for any other class.
+        _resultaIVA10 = Math.Round(If(_numIva = "5", _valor1 / 20, If(_numIva = "10", _valor1 / 10, 0)), 0)
 
         Me.TxtMoneda206.Text = (_resultaIVA10).ToString
         Me.TxtMoneda207.Text = (_totalsinIva).ToString
