@@ -291,7 +291,7 @@ Partial Public Class Debitos_FacturacionElectronica
             MonedaCotizacion()
 
         Catch ex As Exception
-
+            Mensaje(ex.Message)
         Finally
             If TextBox6.Text = "" Then
                 Mensaje("No existe una moneda predeterminada, por favor ingrese una")
