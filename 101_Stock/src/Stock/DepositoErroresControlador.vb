@@ -11,6 +11,7 @@ Partial Public Class DepositoErroresControlador
     Public fechaMinima As Date
     Public dtErrores As DataTable = New DataTable("dtErrores")
     Dim estadoDetalle As Long = 0
+    Dim filaDetalle As DataRow
 #Region " Código generado por el Diseñador de Windows Forms "
 
     Public Sub New()
@@ -147,8 +148,7 @@ Partial Public Class DepositoErroresControlador
         ' rows.
         dtErrores = New DataTable("dtErrores")
 
-        ' CODPRODUCTO has no column style, so it stays hidden. It is the key MakeDataSetErrores
-        ' uses to find rows to update.
+        ' CODPRODUCTO has no column style, so it stays hidden.
         Dim CODPRODUCTO As DataColumn = New DataColumn("CODPRODUCTO", GetType(Long))
         Dim CODIGOBARRA As DataColumn = New DataColumn("CODIGOBARRA", GetType(String))
         Dim DESPRODUCTO As DataColumn = New DataColumn("DESPRODUCTO", GetType(String))
@@ -256,10 +256,10 @@ Partial Public Class DepositoErroresControlador
         If txtDescripcion.Text.Trim = "" Then
             Mensaje("Ingrese Descripcion...", Nothing)
             txtDescripcion.Focus()
-        ElseIf txtNumProducto.Tag = "0" Then
+        ElseIf CStr(txtNumProducto.Tag) = "" OrElse CStr(txtNumProducto.Tag) = "0" Then
             Mensaje("Ingrese Producto...", Nothing)
             txtNumProducto.Focus()
-        ElseIf Val(txtCantidad.Text.Trim) = "0" Then
+        ElseIf Val(txtCantidad.Text.Trim.Replace(",", ".")) = 0 Then
             Mensaje("Ingrese Cantidad...", Nothing)
             txtCantidad.Focus()
         Else
@@ -272,25 +272,27 @@ Partial Public Class DepositoErroresControlador
     Private Sub MakeDataSetErrores()
         dgErrores.DataSource = Nothing
 
-        ' 0 appends a new row. After a grid click sets 2, every Agregar updates matching rows
+        ' 0 appends a new row. After a grid click sets 2, every Agregar updates the clicked row
         ' until LimpiarDetalle resets it to 0.
         If estadoDetalle = 0 Then
             Dim rowErrores As DataRow
             rowErrores = dtErrores.NewRow()
             rowErrores("CODPRODUCTO") = txtNumProducto.Tag
             rowErrores("CODIGOBARRA") = txtNumProducto.Text.Trim
-            ' Val accepts only a period as decimal separator, so text typed as 2,5 is stored as 2.
-            rowErrores("CANTIDAD") = Val(txtCantidad.Text)
+            ' Val accepts only a period as decimal separator, so the comma is replaced first.
+            rowErrores("CANTIDAD") = Val(txtCantidad.Text.Replace(",", "."))
             rowErrores("DESPRODUCTO") = lblDesproducto.Text.Trim
             rowErrores("DESCRIPCION") = txtDescripcion.Text.Trim
 
             dtErrores.Rows.Add(rowErrores)
         Else
             For index As Integer = 0 To dtErrores.Rows.Count - 1
-                ' This updates every row with the same product code, not just the clicked row, so
-                ' duplicate entries for one product all receive the same quantity and description.
-                If dtErrores.Rows(index)("CODPRODUCTO") = txtNumProducto.Tag Then
-                    dtErrores.Rows(index)("CANTIDAD") = Val(txtCantidad.Text)
+                ' Only the row that was clicked in the grid is updated.
+                If dtErrores.Rows(index) Is filaDetalle Then
+                    dtErrores.Rows(index)("CODPRODUCTO") = txtNumProducto.Tag
+                    dtErrores.Rows(index)("CODIGOBARRA") = txtNumProducto.Text.Trim
+                    dtErrores.Rows(index)("DESPRODUCTO") = lblDesproducto.Text.Trim
+                    dtErrores.Rows(index)("CANTIDAD") = Val(txtCantidad.Text.Replace(",", "."))
                     dtErrores.Rows(index)("DESCRIPCION") = txtDescripcion.Text.Trim
                 End If
             Next
@@ -323,15 +325,16 @@ Partial Public Class DepositoErroresControlador
             Dim result As DataGrid.HitTestInfo
             Dim Linea As Long
             result = grilla.HitTest(e.X, e.Y)
-            ' HitTest returns -1 when the click is outside any row. Rows(-1) then throws, the
-            ' empty Catch absorbs it, and estadoDetalle stays unchanged.
-            Linea = result.Row
+            ' HitTest returns -1 when the click is outside any row. The view lookup then
+            ' throws, the empty Catch absorbs it, and estadoDetalle stays unchanged.
+            Linea = dtErrores.Rows.IndexOf(dtErrores.DefaultView(result.Row).Row)
 
             dgErrores.Select(result.Row)
 
-            ' The grid row index is used as a table index, so this holds only while the grid shows
-            ' rows in table order.
+            ' The grid row index is mapped through the view to the table row, so sorting the grid
+            ' does not change which row is loaded.
             cargarLinea(Linea)
+            filaDetalle = dtErrores.Rows(CInt(Linea))
             estadoDetalle = 2
         Catch
 
