@@ -197,7 +197,7 @@ Partial Public Class DepurarProductos
         End If
     End Sub
     ''' <summary>
-    ''' The grid reloads on the first tick after a keypress has set empezoBusqueda. Until then the
+    ''' The grid reloads on the first tick after a text change has set empezoBusqueda. Until then the
     ''' timer keeps ticking and does nothing.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
@@ -239,6 +239,8 @@ Partial Public Class DepurarProductos
         End Try
     End Sub
     Private Sub txtBusqueda_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtBusqueda.TextChanged
+        empezoBusqueda = True
+        elementoBuscado = Me.txtBusqueda.Text.Trim().Replace("'", "''")
         Timer1.Start()
     End Sub
     Private Sub MakeTable()
@@ -322,8 +324,8 @@ Partial Public Class DepurarProductos
     End Sub
     Private Sub txtBusqueda_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtBusqueda.KeyPress
         ' KeyPress fires before the typed character reaches the text box, so this captures the
-        ' text as it was before this key. It is captured only once per pending search, until
-        ' CargarGrillaRegistros clears the flag.
+        ' text as it was before this key. TextChanged then replaces it with the text after the
+        ' key.
         If Not empezoBusqueda Then
             empezoBusqueda = True
             elementoBuscado = Me.txtBusqueda.Text.Trim()
