@@ -210,6 +210,7 @@ Partial Public Class DetalleMesaRapida2
             End If
         Catch ex As Exception
             FlatComboBox1.DataSource = Nothing
+            MsgBox(ex.Message, MsgBoxStyle.Information, "Detalle de Mesa")
         End Try
 
         '------------------------------------------
@@ -428,7 +429,6 @@ Partial Public Class DetalleMesaRapida2
             '-------------------------------------------------------------------------------------------------------
             If Not presupuesto.ActualizarPresupuestoGeneradoParaMesa(codPresupuesto, UsuCodigo, EmpCodigo, TxtMoneda7.TxtMonedaBase, TxtMoneda8.Tag, TxtMoneda11.Tag, _
                                                 TxtMoneda10.TxtMonedaBase, 0, dtDetalle, 1) Then
-                dtDetalle.Clear()
                 Mensaje("No se puede actualizar la Mesa " & FlatComboBox1.GetItemText(FlatComboBox1.SelectedItem), WinPopup1)
             Else
                 Mensaje("Pedido registrado en la mesa " & FlatComboBox1.GetItemText(FlatComboBox1.SelectedItem), WinPopup1)
@@ -582,22 +582,26 @@ Partial Public Class DetalleMesaRapida2
         If Status < 1 Then
             MessageBox.Show("Conexión fallida: " & PUERTOBAL)
             TxtMoneda3.Text = ""
+            Exit Sub
         End If
-        Dim vstrPeso As String
-        Dim MiStringBuilder As New System.Text.StringBuilder()
-        MiStringBuilder.Append(_LePeso())
-        vstrPeso = MiStringBuilder.ToString()
-        If vstrPeso.Length > 18 Then
-            vstrPeso = vstrPeso.Substring(19, 6).Trim
-        End If
-        Dim vdecValorCantidad As Decimal
         Try
-            vdecValorCantidad = Decimal.Parse(vstrPeso)
-        Catch ex As Exception
-            MsgBox(ex.Message)
+            Dim vstrPeso As String
+            Dim MiStringBuilder As New System.Text.StringBuilder()
+            MiStringBuilder.Append(_LePeso())
+            vstrPeso = MiStringBuilder.ToString()
+            If vstrPeso.Length > 18 Then
+                vstrPeso = vstrPeso.Substring(19, Math.Min(6, vstrPeso.Length - 19)).Trim
+            End If
+            Dim vdecValorCantidad As Decimal
+            Try
+                vdecValorCantidad = Decimal.Parse(vstrPeso)
+            Catch ex As Exception
+                MsgBox(ex.Message)
+            End Try
+            TxtMoneda3.TextoSQL(vdecValorCantidad.ToString("##,##0.####"))
+        Finally
+            _FechaPortaSerial()
         End Try
-        TxtMoneda3.TextoSQL(vdecValorCantidad.ToString("##,##0.####"))
-        _FechaPortaSerial()
     End Sub
 
     Private Sub txtmoneda10_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMoneda10.Validated
