@@ -245,13 +245,13 @@ Partial Public Class Devolucion
         valor_pesimo = valor_pesimo.Replace(",", ".")
         txtMoneda11.Tag = valor_pesimo
         ' cVivaIncluido is fixed at 1, so taxed amounts include tax. The net base is gravada minus
-        ' tax plus the discounts; e.g. 1100 − 100 + 50 = 1050.
+        ' tax plus the taxed discounts; e.g. 1100 − 100 + 50 = 1050.
         If cVivaIncluido = 1 Then
             gravada1 = gravada - totaliva10
         Else
             gravada1 = gravada
         End If
-        gravada1 = gravada1 + subDesc
+        gravada1 = gravada1 + descuentogra
         gravada1 = Math.Round(CDec(gravada1), Candecimales)
         st1 = gravada1
         st1 = st1.Replace(".", "")
