@@ -505,11 +505,11 @@ Partial Public Class Devolucion
 
                     Else
 
-                        importeAAplicar = totalsaldo
+                        importeAAplicar = totalsaldo / TxtMoneda1.Text
                         If Me.Tag = "AplicaciónFactura" Then
                             If aplicaCuentaCorriente(importeAAplicar) = True Then
-                                ' totalsaldo is applied as it stands, but the leftover is divided
-                                ' by quote 1. Both amounts must stay in the same units as the
+                                ' totalsaldo and the leftover are both divided by quote 1.
+                                ' Both amounts must stay in the same units as the
                                 ' invoice path.
                                 importeAAplicar = (importe - totalsaldo) / TxtMoneda1.Text
                                 If aplicaReciboaCuenta(importeAAplicar) = True Then
