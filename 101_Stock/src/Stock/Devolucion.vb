@@ -66,10 +66,10 @@ Partial Public Class Devolucion
         For Each configNode In configDoc.Item("configuration").Item("Usuario")
             If configNode.Name = "add" Then
                 If configNode.Attributes.GetNamedItem("key").Value = (Me.Name.ToString & "Color1") Then
-                    TopLeftColor.Color = Color.FromName(configNode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(configNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If configNode.Attributes.GetNamedItem("key").Value = (Me.Name.ToString & "Color2") Then
-                    BottomRightColor.Color = Color.FromName(configNode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(configNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
