@@ -47,6 +47,11 @@ Partial Public Class DevolucionFE
             TextBox4.Focus()
             Exit Sub
         End If
+        If TextBox4.Text.Trim.Length < 8 Then
+            Principal.Mensaje("El Número del Comprobante está incompleto", WinPopup1)
+            TextBox4.Focus()
+            Exit Sub
+        End If
 
         If Not IsDate(Fecha1.FechaCadena) Then
             Principal.Mensaje("Ingrese una fecha", WinPopup1)
