@@ -109,14 +109,14 @@ Partial Public Class DevolucionFE
                                 If ClienteExento <> 1 Then
 
                                     If ivaventa = 0 Then
-                                        TxtMoneda5.TextoSQL(Math.Round(canventa * prebruventa, Candecimales))
+                                        TxtMoneda5.TextoSQL(Math.Round((canventa - cantidadDevuelta) * prebruventa, Candecimales))
                                         TxtMoneda6.Text = 0
                                     Else
                                         TxtMoneda5.Text = 0
-                                        TxtMoneda6.TextoSQL(Math.Round(canventa * prebruventa, Candecimales))
+                                        TxtMoneda6.TextoSQL(Math.Round((canventa - cantidadDevuelta) * prebruventa, Candecimales))
                                     End If
                                 Else
-                                    TxtMoneda5.TextoSQL(Math.Round(canventa * prebruventa, Candecimales))
+                                    TxtMoneda5.TextoSQL(Math.Round((canventa - cantidadDevuelta) * prebruventa, Candecimales))
                                     TxtMoneda6.Text = 0
                                 End If
 
