@@ -134,8 +134,8 @@ Partial Public Class DevolucionFE
                 End If
             End If
 
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
 
             ' For invoice lines this clears a copy, so dtVenta keeps its rows for the next load.
