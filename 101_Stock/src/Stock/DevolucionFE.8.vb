@@ -322,6 +322,7 @@ Partial Public Class DevolucionFE
             ' same check guards the two applying variants.
             If .TextBox51.Tag = 0 Then
                 Mensaje("Debe definir la Forma de Cobro NC para la Nota de Crédito", WinPopup1)
+                .Dispose()
                 Return False
             End If
             .TextBox51.Text = "NC"
