@@ -292,6 +292,8 @@ Partial Public Class DevolucionNeta
         Dim Ct As Long
         If cmdGrabar.Enabled = True Then
             If TextBox7.Text.Trim = "" Then
+                TextBox8.ReadOnly = False
+                GroupBox2.Enabled = True
                 If TextBox8.Text.Trim = "" Then
                     TextBox8.Focus()
                 End If
@@ -358,17 +360,17 @@ Partial Public Class DevolucionNeta
 
             Renglon_Ven("CODPRODUCTO") = sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", "11210", CStr(Principal.EmpCodigo), True)
             Renglon_Ven("COSTOPROMEDIO") = 0
-            Renglon_Ven("CANTIDADVENTA") = 1
+            Renglon_Ven("Cantidad") = 1
             Dim p As Integer = CInt(sentFuncion.Validar_Tabla("I.IVA", "PRODUCTOS P JOIN IVA I ON I.CODIVA = P.CODIVA", "CODPRODUCTO =" & Renglon_Ven("CODPRODUCTO") & " AND P.CODEMPRESA = " & Principal.EmpCodigo & "---", CStr(1), CStr(1), True))
 
             Renglon_Ven("PorIva") = p
-            Renglon_Ven("CodMoneda") = drVentas("CodMoneda")
+            Renglon_Ven("CodMoneda") = sentFuncion.Validar_Tabla("CODMONEDA", "VENTAS", "CODVENTA", CStr(existeVenta), CStr(Principal.EmpCodigo), True)
             Renglon_Ven("PorDesc") = 0
             Renglon_Ven("Porcencomi") = 0
 
             detVentas.Rows.Add(Renglon_Ven)
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         End Try
     End Sub
 
