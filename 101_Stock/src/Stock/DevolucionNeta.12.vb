@@ -224,9 +224,9 @@ Partial Public Class DevolucionNeta
             If kascii = 42 Then
                 MdBuscador.Buscar_Tabla_Ultimo("SUCURSAL", "DESSUCURSAL", "CODSUCURSAL", "NUMSUCURSAL", "Sucursal", "", "", "", "", "", "", "", "", "", "", "", "", "")
                 If MdBuscador.Campo_clave_tablas <> 0 Then
-                    TextBox7.Tag = MdBuscador.Campo_clave_tablas
-                    TextBox7.Text = MdBuscador.Campo_numero_tablas
-                    Label6.Text = MdBuscador.Campo_descripcion_tablas
+                    TextBox11.Tag = MdBuscador.Campo_clave_tablas
+                    TextBox11.Text = MdBuscador.Campo_numero_tablas
+                    Label30.Text = MdBuscador.Campo_descripcion_tablas
                 End If
                 kascii = 0
 
