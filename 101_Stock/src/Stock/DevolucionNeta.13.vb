@@ -38,8 +38,8 @@ Partial Public Class DevolucionNeta
                 ' Finally closes the reader even when reading a field throws.
                 dr.Close()
             End Try
-        Catch
-
+        Catch ex As Exception
+            Mensaje(ex.Message)
         End Try
     End Sub
 
@@ -131,10 +131,10 @@ Partial Public Class DevolucionNeta
     End Sub
 
     Private Sub TxtTipoTransaccion_Validated(sender As Object, e As EventArgs) Handles TxtTipoTransaccion.Validated
-        ' The typed text is matched against CODTIPOTRANSACCION; a zero result means no row and
+        ' The typed text is matched against NUMTIPOTRANSACCION; a zero result means no row and
         ' clears text, tag and label.
         TxtTipoTransaccion.Tag = sentFuncion.Descripcion_Tabla("CODTIPOTRANSACCION", "TIPOTRANSACCION",
-                                                                "CODTIPOTRANSACCION", TxtTipoTransaccion.Text, Principal.EmpCodigo, True)
+                                                                "NUMTIPOTRANSACCION", TxtTipoTransaccion.Text, Principal.EmpCodigo, True)
 
         If TxtTipoTransaccion.Tag <> 0 Then
             ' After a match the box is overwritten with the row's NUMTIPOTRANSACCION, so it ends
