@@ -136,9 +136,13 @@ Partial Public Class DevolucionNeta
         Dim MontoAnticipo As Decimal = Math.Round(((CantidadVenta) * (AnticipoPorPrecioItem)), candecimales, MidpointRounding.AwayFromZero)
 
 
-        ' The advance share is deducted from Gravada only. Iva above was already worked out from
-        ' the full discounted price and is not reduced.
-        Gravada = (Gravada) - (MontoAnticipo)
+        ' The advance share is deducted from Gravada, or from Exenta on an exempt-only line. Iva above
+        ' was already worked out from the full discounted price and is not reduced.
+        If Gravada = Nothing Then
+            Exenta = (Exenta) - (MontoAnticipo)
+        Else
+            Gravada = (Gravada) - (MontoAnticipo)
+        End If
 
         ' The rows below take Exenta and Gravada from TxtMoneda5 and TxtMoneda6, not from the
         ' locals, so these calls must run before the row is filled.
