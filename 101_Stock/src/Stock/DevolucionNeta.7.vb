@@ -384,6 +384,7 @@ Partial Public Class DevolucionNeta
                     MsgBox("Supera el rango otorgado por la SET, " & vbCrLf & _
                           " favor verificar el mismo", MsgBoxStyle.Critical, "ATENCIÓN")
                     Me.Dispose()
+                    Exit Sub
                 End If
 
 
