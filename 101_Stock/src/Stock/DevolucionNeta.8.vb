@@ -44,9 +44,10 @@ Partial Public Class DevolucionNeta
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             precio = CType(txtPrecio.Text, Decimal)
                             ' Setting fase to 5 ends the While after this pass, because the
-                            ' increment below makes it 6. Rows still left in this pass are then
-                            ' tested under case 5.
+                            ' increment below makes it 6. Rows still left in this pass are
+                            ' skipped.
                             fase = 5
+                            Exit For
                         End If
                     Case 2
                         If detPrecio.Rows(i)("codtipocliente") = tipoCliente And detPrecio.Rows(i)("codmoneda") = TextBox6.Tag Then
@@ -54,6 +55,7 @@ Partial Public Class DevolucionNeta
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             precio = CType(txtPrecio.Text, Decimal)
                             fase = 5
+                            Exit For
                         End If
                     Case 3
                         If detPrecio.Rows(i)("codtipocliente") = tipoCliente And detPrecio.Rows(i)("codmoneda") = TextBox15.Tag Then
@@ -64,6 +66,7 @@ Partial Public Class DevolucionNeta
                             ' gives 73000. TxtMoneda1 must hold a nonzero number, or the Decimal
                             ' division or cast throws.
                             txtPrecio.Text = Math.Round(precioProducto * cotizacionVenta / cotizacionMoneda, candecimales)
+                            precio = CType(txtPrecio.Text, Decimal)
                             fase = 5
                         End If
                     Case 4
