@@ -268,11 +268,13 @@ Partial Public Class DevolucionTORVELIX
                         Mensajes("El  ESN " & TextBox21.Text.Trim & " no existe o no ha sido vendido aún ")
                     End If
                     Me.TextBox21.Focus()
+                    Exit Sub
                 End If
             Else
                 Me.TextBox21.Tag = 0
                 Mensajes("El  ESN " & TextBox21.Text.Trim & " no existe o no ha sido vendido aún ")
                 Me.TextBox21.Focus()
+                Exit Sub
             End If
             Me.CargarDsn()
         End If
@@ -318,11 +320,13 @@ Partial Public Class DevolucionTORVELIX
                         Mensajes("Simcard " & TextBox5.Text.Trim & " no existe o no se ha vendido aún ")
                     End If
                     Me.TextBox5.Focus()
+                    Exit Sub
                 End If
             Else
                 Me.TextBox5.Tag = 0
                 Mensajes("Simcard " & TextBox5.Text.Trim & " no existe o no se ha vendido aún ")
                 Me.TextBox5.Focus()
+                Exit Sub
             End If
             Call CargarSimCard()
         End If
@@ -351,6 +355,7 @@ Partial Public Class DevolucionTORVELIX
                 For cont = 0 To detSimcard.Rows.Count - 1
                     If TextBox5.Text = detSimcard.Rows(cont).Item("NUMSIMCARD") Then
                         Mensajes("SIMCARD ya fue cargado en el detalle...")
+                        detSimcard.DefaultView.RowFilter = ""
                         TextBox5.Focus()
                         Exit Sub
                     End If
