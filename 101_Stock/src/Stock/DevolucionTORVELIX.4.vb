@@ -418,6 +418,11 @@ Partial Public Class DevolucionTORVELIX
                 j = Me.Linea - 1
                 Linea = 0
 
+                Dim copiaDevolucion As DataTable = detDevolucion.Copy()
+                Dim copiaSimcard As DataTable = detSimcard.Copy()
+                Dim copiaDsn As DataTable = detDsn.Copy()
+                Dim copiaTarjetas As DataTable = detTarjetas.Copy()
+
 
                 Try
                     detDevolucion.Rows(j).Delete()
@@ -509,9 +514,13 @@ Partial Public Class DevolucionTORVELIX
                     End If
 
                 Catch ex As Exception
-                    ' Any error in the block above ends up here. The renumbering and totals below
-                    ' still run.
-                    Mensajes("Seleccione una linea!")
+                    ' Any error in the block above ends up here. The tables are put back as they
+                    ' were before the renumbering and totals below run.
+                    MsgBox(ex.Message)
+                    RestaurarTabla(detDevolucion, copiaDevolucion)
+                    RestaurarTabla(detSimcard, copiaSimcard)
+                    RestaurarTabla(detDsn, copiaDsn)
+                    RestaurarTabla(detTarjetas, copiaTarjetas)
                 End Try
 
 
@@ -572,6 +581,12 @@ Partial Public Class DevolucionTORVELIX
         End If
 
 
+    End Sub
+
+    Private Sub RestaurarTabla(ByVal tabla As DataTable, ByVal copia As DataTable)
+        tabla.DefaultView.RowFilter = ""
+        tabla.Clear()
+        tabla.Merge(copia)
     End Sub
 
 #End Region
