@@ -305,7 +305,7 @@ Partial Public Class DevolucionTORVELIX
                             Exit For
                         End If
                     Case 2 'prioridad/moneda2
-                        If detPrecio.Rows(fila).Item("CODTIPOCLIENTE") = Val(tipoCliente) And detPrecio.Rows(fila).Item("CODPRIORIDAD") = CodPrioridad Then
+                        If detPrecio.Rows(fila).Item("CODTIPOCLIENTE") = Val(tipoCliente) And detPrecio.Rows(fila).Item("CODPRIORIDAD") = CodPrioridad And TxtMoneda1.Text.Trim.Length > 0 Then
                             txtPrecio.Text = detPrecio.Rows(fila).Item("PRECIOVENTA")
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             Cotizacion1 = TxtMoneda1.Text
@@ -326,7 +326,7 @@ Partial Public Class DevolucionTORVELIX
                             Exit For
                         End If
                     Case 4 'sin prioridad/moneda2
-                        If detPrecio.Rows(fila).Item("CODTIPOCLIENTE") = Val(tipoCliente) And detPrecio.Rows(fila).Item("CODMONEDA") = Me.TextBox15.Tag Then
+                        If detPrecio.Rows(fila).Item("CODTIPOCLIENTE") = Val(tipoCliente) And detPrecio.Rows(fila).Item("CODMONEDA") = Me.TextBox15.Tag And TxtMoneda1.Text.Trim.Length > 0 Then
                             Cotizacion1 = TxtMoneda1.Text
                             Cotizacion2 = TxtMoneda24.Text
                             txtPrecio.Text = Math.Round((PrecioTexto * Cotizacion2) / Cotizacion1, Candecimales)
@@ -336,7 +336,7 @@ Partial Public Class DevolucionTORVELIX
                             Exit For
                         End If
                     Case 5 'sin prioridad/moneda3
-                        If detPrecio.Rows(fila).Item("CODTIPOCLIENTE") = Val(tipoCliente) And detPrecio.Rows(fila).Item("CODMONEDA") = Me.TextBox16.Tag Then
+                        If detPrecio.Rows(fila).Item("CODTIPOCLIENTE") = Val(tipoCliente) And detPrecio.Rows(fila).Item("CODMONEDA") = Me.TextBox16.Tag And TxtMoneda1.Text.Trim.Length > 0 Then
                             Cotizacion1 = TxtMoneda1.Text
                             Cotizacion2 = TxtMoneda24.Text
                             txtPrecio.Text = Math.Round((PrecioTexto * Cotizacion2) / Cotizacion1, Candecimales)
@@ -346,7 +346,7 @@ Partial Public Class DevolucionTORVELIX
                             Exit For
                         End If
                     Case Else
-                        If detPrecio.Rows(fila).Item("CODTIPOCLIENTE") = Val(tipoCliente) Then
+                        If detPrecio.Rows(fila).Item("CODTIPOCLIENTE") = Val(tipoCliente) And TxtMoneda1.Text.Trim.Length > 0 Then
                             Cotizacion1 = TxtMoneda1.Text
                             Cotizacion2 = TxtMoneda24.Text
                             txtPrecio.Text = Math.Round((PrecioTexto * Cotizacion2) / Cotizacion1, Candecimales)
@@ -415,6 +415,8 @@ Partial Public Class DevolucionTORVELIX
             Me.TextBox15.DataBindings.Add(New Binding("Tag", buscar_cotizacion, "Table.MONEDA1"))
             Me.TextBox16.DataBindings.Add(New Binding("Tag", buscar_cotizacion, "Table.MONEDA2"))
         Catch
+            Me.TxtMoneda1.TextoSQL("")
+            Me.TxtMoneda2.TextoSQL("")
         Finally
             If Me.TxtMoneda1.Text.Length = 0 Or Me.TxtMoneda2.Text.Length = 0 Then
                 Mensajes("No existe una cotización cargada para la fecha " + Me.Fecha1.FechaCadena + " , por favor ingrese una")
