@@ -72,7 +72,9 @@ Partial Public Class DevolucionTORVELIX
         frm.TextBox12.Text = "0"
         frm.cargaFormaPago()
         frm.Grabar()
-        If Val(frm.TextBox1.Text) > 0 Then
+        Dim aplicado As Boolean = Val(frm.TextBox1.Text) > 0
+        frm.Dispose()
+        If aplicado Then
             Return True
         Else
             Return False
