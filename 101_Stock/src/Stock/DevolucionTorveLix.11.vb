@@ -221,7 +221,7 @@ Partial Public Class DevolucionTORVELIX
 
                 TextBox17.Focus()
             End If
-            CargarTpy()
+            If TextBox17.Tag <> 0 Then CargarTpy()
         End If
     End Sub
 
@@ -352,6 +352,7 @@ Partial Public Class DevolucionTORVELIX
             proc.StartInfo.FileName = "calc.exe"
             proc.StartInfo.Arguments = "  "
             proc.Start()
+            proc.Dispose()
         End If
 
         If e.KeyCode = Keys.F2 Then
