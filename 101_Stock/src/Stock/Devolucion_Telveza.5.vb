@@ -134,8 +134,10 @@ Partial Public Class Devolucion_Telveza
                 Mensaje("El registro no se ha modificado, vuelva a intentarlo")
             Else
                 Mensaje("Registro modificado correctamente")
-                ' Only a successful update refreshes the next number and printer and then prints.
+                ' Only a successful update refreshes the printer and then prints, keeping the saved number.
+                Dim numActual As String = TextBox4.Text
                 TraerUltimoNumeroEImpresora()
+                TextBox4.Text = numActual
                 ImprimirComprobante()
             End If
             ' Clearing the caption after an update attempt, successful or not, keeps a later
