@@ -524,6 +524,7 @@ Partial Public Class Devolucion_Telveza
             Else
                 Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, EmpCodigo)
                 nomImpresora = ""
+                TextBox4.Text = ""
                 Try
                     dr = sentdetpc.Ultimo_CNN2(TextBox3.Tag, IpMaquina, EmpCodigo, SucCodigo) 'codigocomprobante, ipmaquina, codempresa, codsucursal
                     Try
