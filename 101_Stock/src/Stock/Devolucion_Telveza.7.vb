@@ -50,9 +50,11 @@ Partial Public Class Devolucion_Telveza
             TextBox15.DataBindings.Add(New Binding("Tag", dscotizacion, "Table.MONEDA1"))
             TextBox16.DataBindings.Add(New Binding("Tag", dscotizacion, "Table.MONEDA2"))
         Catch
+            TxtMoneda1.TextoSQL("")
+            TxtMoneda2.TextoSQL("")
         Finally
-            ' This runs even after an exception. If the lookup failed before the text was set, any
-            ' earlier value stays, so the message appears only when a rate field is empty.
+            ' This runs even after an exception. A failed lookup empties the rate fields, so the
+            ' message appears whenever a rate field is empty.
             If TxtMoneda1.Text.Length = 0 Or TxtMoneda2.Text.Length = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " + TextBox6.Text + " , por favor ingrese una")
             End If
