@@ -59,8 +59,8 @@ Partial Public Class Devolucion_Telveza
         ' The collector code is read from the client record, keyed by the client number in
         ' TextBox2.
         frmCobro.TextBox10.Tag = sentFuncion.Validar_Tabla("CODCOBRADOR", "CLIENTES", "NUMCLIENTE", TextBox2.Text, EmpCodigo, "")
-        frmCobro.TextBox10.Text = sentFuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", TextBox10.Tag, EmpCodigo)
-        frmCobro.Label16.Text = sentFuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", TextBox2.Text, EmpCodigo)
+        frmCobro.TextBox10.Text = sentFuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", frmCobro.TextBox10.Tag, EmpCodigo)
+        frmCobro.Label16.Text = sentFuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", frmCobro.TextBox10.Text, EmpCodigo)
         frmCobro.TextBox26.Visible = True
         frmCobro.TextBox27.Visible = True
         frmCobro.TextBox28.Visible = True
@@ -117,8 +117,8 @@ Partial Public Class Devolucion_Telveza
         frmCobro.TxtMoneda6.Text = TxtMoneda2.Text
         frmCobro.TxtMoneda4.Text = importe
         frmCobro.TextBox10.Tag = sentFuncion.Validar_Tabla("CODCOBRADOR", "CLIENTES", "NUMCLIENTE", TextBox2.Text, EmpCodigo, "")
-        frmCobro.TextBox10.Text = sentFuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", TextBox10.Tag, EmpCodigo)
-        frmCobro.Label16.Text = sentFuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", TextBox2.Text, EmpCodigo)
+        frmCobro.TextBox10.Text = sentFuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", frmCobro.TextBox10.Tag, EmpCodigo)
+        frmCobro.Label16.Text = sentFuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", frmCobro.TextBox10.Text, EmpCodigo)
         frmCobro.TextBox26.Visible = True
         frmCobro.TextBox27.Visible = True
         frmCobro.TextBox28.Visible = True
@@ -179,8 +179,8 @@ Partial Public Class Devolucion_Telveza
         frmCobro.TxtMoneda6.Text = TxtMoneda2.Text
         frmCobro.TxtMoneda4.Text = importe
         frmCobro.TextBox10.Tag = sentFuncion.Validar_Tabla("CODCOBRADOR", "CLIENTES", "NUMCLIENTE", TextBox2.Text, EmpCodigo, "")
-        frmCobro.TextBox10.Text = sentFuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", TextBox10.Tag, EmpCodigo)
-        frmCobro.Label16.Text = sentFuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", TextBox2.Text, EmpCodigo)
+        frmCobro.TextBox10.Text = sentFuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", frmCobro.TextBox10.Tag, EmpCodigo)
+        frmCobro.Label16.Text = sentFuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", frmCobro.TextBox10.Text, EmpCodigo)
         frmCobro.TextBox26.Visible = True
         frmCobro.TextBox27.Visible = True
         frmCobro.TextBox28.Visible = True
@@ -237,8 +237,8 @@ Partial Public Class Devolucion_Telveza
         frmCobro.TxtMoneda6.Text = TxtMoneda2.Text
         frmCobro.TxtMoneda4.Text = importe
         frmCobro.TextBox10.Tag = sentFuncion.Validar_Tabla("CODCOBRADOR", "CLIENTES", "NUMCLIENTE", TextBox2.Text, EmpCodigo, "")
-        frmCobro.TextBox10.Text = sentFuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", TextBox10.Tag, EmpCodigo)
-        frmCobro.Label16.Text = sentFuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", TextBox2.Text, EmpCodigo)
+        frmCobro.TextBox10.Text = sentFuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", frmCobro.TextBox10.Tag, EmpCodigo)
+        frmCobro.Label16.Text = sentFuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", frmCobro.TextBox10.Text, EmpCodigo)
         frmCobro.TextBox26.Visible = True
         frmCobro.TextBox27.Visible = True
         frmCobro.TextBox28.Visible = True
