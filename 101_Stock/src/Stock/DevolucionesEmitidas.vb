@@ -69,8 +69,8 @@ Partial Public Class DevolucionesEmitidas
     End Sub
 
     ''' <summary>
-    ''' Only a change of BottomRightColor runs this handler, and it is the only place that sets
-    ''' Color1 and Color2. Both names are captured here so that _Closing can write them back.
+    ''' Only a change of BottomRightColor runs this handler. Both names are captured here, and
+    ''' again in _Closing, so that _Closing can write them back.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged
         Me.Refresh()
@@ -161,6 +161,8 @@ Partial Public Class DevolucionesEmitidas
         m_xmld.Load(fileIn.FullName)
         'obtiene el nodo principal
         m_nodelist = m_xmld("configuration")("Usuario").ChildNodes
+        Color1 = Me.TopLeftColor.Color.Name.ToString
+        Color2 = Me.BottomRightColor.Color.Name.ToString
         ' Only entries already in the file are updated. A key that is not present is never added,
         ' so its value is not kept. Save then rewrites the whole file.
         For Each m_node In m_nodelist
@@ -757,7 +759,7 @@ Partial Public Class DevolucionesEmitidas
     Private Sub TextBox6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox6.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                Me.TextBox11.Focus()
+                Me.TextBox12.Focus()
                 e.Handled = True
             Case Keys.Down
                 Me.TextBox5.Focus()
@@ -875,13 +877,13 @@ Partial Public Class DevolucionesEmitidas
     End Sub
 #Region "Funciones y procedimientos"
     Public Function Validaciones() As Boolean
-        If Me.TextBox1.Text.Length <> 0 And Me.TextBox2.Text.Length <> 0 Then
+        If Me.TextBox8.Text.Length <> 0 And Me.TextBox7.Text.Length <> 0 Then
             ' This is a string comparison, so characters are compared left to right and "10"
             ' counts as less than "9". It only runs when both boxes hold text; an empty end always
             ' passes.
-            If Me.TextBox2.Text < Me.TextBox1.Text Then
+            If Me.TextBox7.Text < Me.TextBox8.Text Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....", Nothing)
-                Me.TextBox2.Focus()
+                Me.TextBox7.Focus()
                 Return False
             Else
                 Return True
