@@ -44,7 +44,7 @@ Public Class DiagnosticoPacientes
             ' The new id is one more than the highest in the whole table, across all companies; an
             ' empty table gives 1, a maximum of 41 gives 42.
             sql = "DECLARE @CODIGO AS NUMERIC(18) " & _
-                  "SET @CODIGO = (SELECT ISNULL(MAX(CODDIAGNOSTICO), 0) + 1 FROM DIAGNOSTICOPACIENTE) " & _
+                  "SET @CODIGO = (SELECT ISNULL(MAX(CODDIAGNOSTICO), 0) + 1 FROM DIAGNOSTICOPACIENTE WITH (UPDLOCK, HOLDLOCK)) " & _
                   "INSERT INTO DIAGNOSTICOPACIENTE(CODDIAGNOSTICO, CODIGO, CODUSUARIO,CODEMPRESA,NUMDIAGNOSTICO, DESDIAGNOSTICO, FECGRA, DIAGNOSTICOCONDICION) " & _
                   "VALUES(@CODIGO, @CODIGOVERIFICADO, " & codUsuario & ", " & codEmpresa & ",@NUMDIAGNOSTICO,@DESDIAGNOSTICO,GETDATE(),@CONDICION)"
             cmd.CommandText = sql
