@@ -272,6 +272,7 @@ Partial Public Class Dias
         CargarDatos = True
         If cmdGrabar.Text = "&Grabar Mod." Then
             cmdGrabar.Text = "&Grabar"
+            AsignarDataBindsBuscar(CLng(Val(TextBox1.Tag)))
         Else
             Limpiar()
             VerificarDatos()
@@ -400,7 +401,7 @@ Partial Public Class Dias
         End Select
     End Sub
     Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
-        Mensaje(funcion.crear_validated_codigo(cmdGrabar, TextBox1, TextBox2, "CODPAIS", "PAIS", "NUMPAIS", EmpCodigo))
+        Mensaje(funcion.crear_validated_codigo(cmdGrabar, TextBox1, TextBox2, "CODDIA", "DIAS", "NUMDIA", EmpCodigo))
     End Sub
     Private Sub infPais()
         Ver = New VerInformes
