@@ -248,7 +248,7 @@ Partial Public Class DiferenciadeCostosCanje
                 TextBox11.Focus()
                 e.Handled = True
             Case Keys.Down
-                TextBox12.Focus()
+                TextBox13.Focus()
                 e.Handled = True
         End Select
     End Sub
