@@ -115,10 +115,10 @@ Partial Public Class DigCompra_Nuevo_Completo
                         nodo.Attributes.GetNamedItem("value").Value = "0"
                     End If
                 End If
-                If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
+                If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" AndAlso Not (Color1 Is Nothing) Then
                     nodo.Attributes.GetNamedItem("value").Value = Color1
                 End If
-                If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
+                If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" AndAlso Not (Color2 Is Nothing) Then
                     nodo.Attributes.GetNamedItem("value").Value = Color2
                 End If
             End If
@@ -161,6 +161,14 @@ Partial Public Class DigCompra_Nuevo_Completo
         TxtMoneda1.Text = ""
         PictureBox1.Tag = ""
         PictureBox1.Image = Nothing
+    End Sub
+
+    Private Sub LimpiarComprobante()
+        limpiar()
+        TextBox1.Tag = 0
+        TextBox5.Tag = 0
+        TextBox9.Text = ""
+        dgDetalle.DataSource = Nothing
     End Sub
 
     Public Sub texto()
@@ -220,7 +228,9 @@ Partial Public Class DigCompra_Nuevo_Completo
     Sub cargar_imagen()
         PictureBox1.DataBindings.Clear()
         PictureBox1.Tag = ""
+        If Not (PictureBox1.Image Is Nothing) Then PictureBox1.Image.Dispose()
         PictureBox1.Image = Nothing
+        If Not (MemoryFile Is Nothing) Then MemoryFile.Close()
         dtImagen.Rows.Clear()
         dtImagen = SentCompras.DsRecorrerImagen_Asignar_IMAGEN(CLng(TextBox9.Text))
         Try
@@ -336,7 +346,12 @@ Partial Public Class DigCompra_Nuevo_Completo
         If file.ShowDialog = 1 Then
             imagen = file.FileName
 
-            PictureBox1.Image = System.Drawing.Image.FromFile(file.FileName)
+            Dim nuevo As New MemoryStream(System.IO.File.ReadAllBytes(file.FileName))
+            Dim anterior As System.Drawing.Image = PictureBox1.Image
+            PictureBox1.Image = System.Drawing.Image.FromStream(nuevo)
+            If Not (anterior Is Nothing) Then anterior.Dispose()
+            If Not (MemoryFile Is Nothing) Then MemoryFile.Close()
+            MemoryFile = nuevo
 
         End If
     End Sub
@@ -534,6 +549,8 @@ Partial Public Class DigCompra_Nuevo_Completo
                     PictureBox1.Tag = ""
                 End If
             Catch ex As Exception
+                LimpiarComprobante()
+                Mensaje("No se pudo cargar el comprobante: " & ex.Message, Nothing)
             End Try
         End If
     End Sub
@@ -1108,7 +1125,7 @@ Partial Public Class DigCompra_Nuevo_Completo
     Private Sub TextBox10_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox10.KeyPress
         Dim id As Short
         id = Asc(e.KeyChar())
-        If InStr(StringCadena, Chr(id)) = False Then id = 0 Else If id = System.Windows.Forms.Keys.Enter Then Me.TextBox5.Focus()
+        If InStr(StringCadena, Chr(id)) = False Then e.Handled = True Else If id = System.Windows.Forms.Keys.Enter Then Me.TextBox5.Focus()
     End Sub
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
@@ -1389,7 +1406,7 @@ Partial Public Class DigCompra_Nuevo_Completo
                 TextBox4.Text = funcion.Descripcion_Tabla("NROTIMBRADO", "PROVEEDOR", "CODPROVEEDOR", TextBox1.Tag, EmpCodigo)
                 TextBox5.Text = funcion.Descripcion_Tabla("NUMTIPOCOMPRO", "TIPOCOMPROBANTE", "CODCOMPROBANTE = (SELECT CODCOMPROBANTE FROM COMPRAS WHERE CODCOMPRA = " & TextBox5.Tag & ") AND CODEMPRESA", EmpCodigo, EmpCodigo)
                 TextBox8.Text = funcion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox5.Text, EmpCodigo)
-                If Campo3_clave <> "0" Then
+                If funcion.Validar_Tabla("CODCOMPRA", "COMPRAS", "CODCOMPRA", TextBox5.Tag, EmpCodigo) <> 0 Then
                     TextBox7.Text = funcion.Descripcion_Tabla("CONVERT(VARCHAR(10),FECHACOMPRA,103)", "COMPRAS", "CODCOMPRA", TextBox5.Tag, EmpCodigo)
                 Else
                     TextBox7.Text = "0"
@@ -1409,19 +1426,21 @@ Partial Public Class DigCompra_Nuevo_Completo
                 End If
             End If
         Catch ex As Exception
+            LimpiarComprobante()
+            Mensaje("No se pudo cargar el comprobante: " & ex.Message, Nothing)
         End Try
     End Sub
 
     Private Sub TextBox5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
         Dim id As Short
         id = Asc(e.KeyChar())
-        If InStr(StringCadena, Chr(id)) = False Then id = 0 Else If id = System.Windows.Forms.Keys.Enter Then Me.TextBox6.Focus()
+        If InStr(StringCadena, Chr(id)) = False Then e.Handled = True Else If id = System.Windows.Forms.Keys.Enter Then Me.TextBox6.Focus()
     End Sub
 
     Private Sub TextBox6_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox6.KeyPress
         Dim id As Short
         id = Asc(e.KeyChar())
-        If InStr(StringCadena, Chr(id)) = False Then id = 0 Else If id = System.Windows.Forms.Keys.Enter Then Me.Button7.Focus()
+        If InStr(StringCadena, Chr(id)) = False Then e.Handled = True Else If id = System.Windows.Forms.Keys.Enter Then Me.Button7.Focus()
     End Sub
 
     Private Sub TextBox6_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox6.TextChanged
