@@ -198,6 +198,7 @@ Partial Public Class DigCompra_Ultimo
         ToolTip1.SetToolTip(Button3, "Elimina la Digitalización")
         ToolTip1.SetToolTip(Button4, "Salir del Proceso de Digitalización")
 
+        RemoveHandler KeyPress, AddressOf Me.Salir
         AddHandler KeyPress, AddressOf Me.Salir
     End Sub
     Private Sub Salir(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
@@ -309,7 +310,7 @@ Partial Public Class DigCompra_Ultimo
     Private Sub Button3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button3.Click
         If Me.TextBox1.Tag <> 0 Or Me.TextBox5.Tag <> 0 Or Me.PictureBox1.Image IsNot Nothing = True Then
 
-            Dim result As Integer = MsgBox("¿Esta Seguro que desea Borrar la Digitalización?", MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, "Digitalización")
+            Dim result As Integer = MsgBox("¿Esta Seguro que desea Borrar la Digitalización?", MsgBoxStyle.OkCancel + MsgBoxStyle.Question, "Digitalización")
 
             If result = MsgBoxResult.Ok Then
 
@@ -361,7 +362,12 @@ Partial Public Class DigCompra_Ultimo
         file.Filter = "Archivo JPG (*.jpg)|*.jpg|Archivo PNG (*.png)|*.png|Archivo BMP (*.bmp)|*.bmp"
         If file.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             imagen = file.FileName
-            PictureBox1.Image = System.Drawing.Image.FromFile(file.FileName)
+            Dim anterior As Image = PictureBox1.Image
+            Using img As Image = System.Drawing.Image.FromFile(file.FileName)
+                PictureBox1.Image = New Bitmap(img)
+            End Using
+            If Not anterior Is Nothing Then anterior.Dispose()
+            If _originalSize.IsEmpty Then _originalSize = PictureBox1.Size
         End If
 
     End Sub
@@ -449,7 +455,7 @@ Partial Public Class DigCompra_Ultimo
     Private Sub MakeDataStyle()
         Dim TableStyle As New DataGridTableStyle
 
-        TableStyle.MappingName = "detCompra"
+        TableStyle.MappingName = "DETALLE"
         TableStyle.AlternatingBackColor = Color.LightGray
         TableStyle.AllowSorting = False
 
@@ -475,20 +481,20 @@ Partial Public Class DigCompra_Ultimo
         TableStyle.GridColumnStyles.Add(col1)
 
         col1 = New DataGridTextBoxColumn
-        col1.MappingName = "CostoBruto"
+        col1.MappingName = "Precio Unitario"
         col1.HeaderText = "Costo"
         col1.Width = 70
         TableStyle.GridColumnStyles.Add(col1)
 
         col1 = New DataGridTextBoxColumn
-        col1.MappingName = "Exenta"
-        col1.HeaderText = "Exenta"
+        col1.MappingName = "IVA"
+        col1.HeaderText = "IVA"
         col1.Width = 75
         TableStyle.GridColumnStyles.Add(col1)
 
         col1 = New DataGridTextBoxColumn
-        col1.MappingName = "Gravada"
-        col1.HeaderText = "Gravada"
+        col1.MappingName = "Total"
+        col1.HeaderText = "Total"
         col1.Width = 80
         TableStyle.GridColumnStyles.Add(col1)
 
@@ -573,7 +579,8 @@ Partial Public Class DigCompra_Ultimo
                 Cargar_Grilla()
 
             Catch ex As Exception
-
+                Me.TextBox5.Tag = 0
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Digitalización")
             End Try
         Else
             MsgBox("Comprobante DIGITALIZADO!!", MsgBoxStyle.Exclamation, "Digitalización") : TextBox10.Focus()
@@ -587,6 +594,7 @@ Partial Public Class DigCompra_Ultimo
         TeclaPresionada = Asc(e.KeyChar)
         If InStr(StringCadena, Chr(TeclaPresionada)) = 0 Then
             TeclaPresionada = 0
+            e.Handled = True
         Else
             If TeclaPresionada = 13 Then Me.TextBox5.Focus()
         End If
@@ -613,7 +621,7 @@ Partial Public Class DigCompra_Ultimo
             Me.TextBox2.Text = funcion.Descripcion_Tabla("APELLIDO) + ' ' + RTRIM(NOMBRE", "PROVEEDOR", "CODPROVEEDOR", Me.TextBox1.Tag, EmpCodigo)
             Me.TextBox3.Text = funcion.Descripcion_Tabla("RUC", "PROVEEDOR", "CODPROVEEDOR", Me.TextBox1.Tag, EmpCodigo)
 
-            Me.TextBox5.Tag = funcion.Descripcion_Tabla_sin_Empresa("CODCOMPRA", "COMPRAS", "CODPROVEEDOR = " & TextBox1.Tag & " AND NROTIMBRADO = '" & TextBox4.Text & "' AND NUMCOMPRA", TextBox6.Text)
+            Me.TextBox5.Tag = funcion.Descripcion_Tabla_sin_Empresa("CODCOMPRA", "COMPRAS", "CODPROVEEDOR = " & TextBox1.Tag & " AND NROTIMBRADO = '" & TextBox4.Text.Replace("'", "''") & "' AND NUMCOMPRA", TextBox6.Text)
             Me.TextBox5.Text = funcion.Descripcion_Tabla("NUMTIPOCOMPRO", "TIPOCOMPROBANTE", "CODCOMPROBANTE = (SELECT CODCOMPROBANTE FROM COMPRAS WHERE CODCOMPRA = " & TextBox5.Tag & ") AND CODEMPRESA", EmpCodigo, EmpCodigo)
             Me.TextBox8.Text = funcion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox5.Text, EmpCodigo)
             Me.TextBox6.Text = funcion.Descripcion_Tabla("NUMCOMPRA", "COMPRAS", "CODCOMPRA", TextBox5.Tag, EmpCodigo)
@@ -631,7 +639,8 @@ Partial Public Class DigCompra_Ultimo
             MakeDataStyle()
 
         Catch ex As Exception
-
+            Me.TextBox5.Tag = 0
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Digitalización")
         End Try
     End Sub
     Private Sub TextBox5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
@@ -639,6 +648,7 @@ Partial Public Class DigCompra_Ultimo
         TeclaPresionada = Asc(e.KeyChar)
         If InStr(StringCadena, Chr(TeclaPresionada)) = 0 Then
             TeclaPresionada = 0
+            e.Handled = True
         Else
             If TeclaPresionada = 13 Then Me.TextBox6.Focus()
         End If
@@ -648,6 +658,7 @@ Partial Public Class DigCompra_Ultimo
         TeclaPresionada = Asc(e.KeyChar)
         If InStr(StringCadena, Chr(TeclaPresionada)) = 0 Then
             TeclaPresionada = 0
+            e.Handled = True
         Else
             If TeclaPresionada = 13 Then Button2.Focus()
         End If
