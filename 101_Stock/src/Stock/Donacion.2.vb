@@ -222,7 +222,7 @@ Partial Public Class Donacion
                 ''''''ME DIRIJO A CAMPO CODIGO BARRA DETALLE
                 TextBox2.Focus()
             End If
-            If KeyAscii = 42 And Not TextBox2.ReadOnly Then
+            If KeyAscii = 42 And Not TextBox7.ReadOnly Then
                 Buscar_Tabla_Ultimo("CLIENTES", "LTRIM(RTRIM(APELLIDO)+' '+ RTRIM(NOMBRE))", "CODCLIENTE", "NUMCLIENTE" _
                 , "Buscar Clientes", "", "", "", "NUMCEDULA", "Cédula" _
                 , "RUC", "RUC", "ISNULL(CONVERT(VARCHAR, FECHANACIMIENTO, 103),'')", "Fecha de Nacimiento", "", "")
@@ -461,7 +461,7 @@ Partial Public Class Donacion
                     Exit Sub
                 End If
 
-                Dim dblIdetifContratoCI As Long = sentFuncion.Maximo("CAST(NUMDONACION AS INTEGER)", "DONACION WHERE CODEMPRESA = 1")
+                Dim dblIdetifContratoCI As Long = sentFuncion.Maximo("CAST(NUMDONACION AS INTEGER)", "DONACION WHERE CODEMPRESA = " & EmpCodigo)
                 Textbox4.Text = dblIdetifContratoCI + 1
 
             Else
