@@ -437,6 +437,7 @@ Total:  'LLamada al procedimiento de Calculo de Totales
         TxtMoneda3.TextoSQL(Math.Round(CDec(detAjustes.Rows(Linea - 1).Item("Monto")), 0))
         TxtMoneda8.TextoSQL(Math.Round(CDec(detAjustes.Rows(Linea - 1).Item("MontoDisp")), 0))
         TxtMoneda9.TextoSQL(Math.Round(CDec(detAjustes.Rows(Linea - 1).Item("MontoUtil")), 0))
+        TxtMoneda10.TextoSQL(Math.Round(CDec(detAjustes.Rows(Linea - 1).Item("MontoAsig")), 0))
 
         txtNumSucursal.Focus()
         ' Marks the row as being edited, so the next MakeDataSet replaces it instead of adding a
@@ -464,8 +465,11 @@ Total:  'LLamada al procedimiento de Calculo de Totales
                     Exit Sub
                 End If
             Else
-                ' In edit mode only the stored amounts are summed. The edited amount is checked on
-                ' its own against the total below.
+                ' In edit mode the stored amount of the edited line is replaced by the entered
+                ' amount in the running sum.
+                If k = Linea Then
+                    suma = suma - detAjustes.Rows(k - 1).Item("monto") + If(IsNumeric(TxtMoneda3.Text), CDec(TxtMoneda3.Text), 0)
+                End If
                 If suma > CantT Then
                     ss = "Monto superior al Total de Donación"
                     Mensaje(ss, WinPopup1)
