@@ -9,8 +9,8 @@ Partial Public Class Donacion
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
         ' Color.Name returns a colour name only for named colours and a hex string otherwise.
-        ' Color.FromName turns back only names, so only named colours round-trip through the
-        ' settings file.
+        ' Configuraciones reads back either form, so named and custom colours round-trip through
+        ' the settings file.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -62,10 +62,10 @@ Partial Public Class Donacion
             If childNode.Name = "add" Then
                 'verificamos los valores de los colores
                 If childNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    TopLeftColor.Color = Color.FromName(childNode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(childNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If childNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    BottomRightColor.Color = Color.FromName(childNode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(childNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -397,6 +397,7 @@ Partial Public Class Donacion
                 Fecha2.FechaCadena, TxtMoneda6.TxtMonedaBase, TxtMoneda12.TxtMonedaBase)
             Catch ex As Exception
                 Mensaje("insert " + ex.ToString)
+                TextBox1.Text = "0"
             End Try
 
             ' InsertarDonacion returns the new code into TextBox1.Text, and 0 means nothing was
