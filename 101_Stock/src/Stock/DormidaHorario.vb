@@ -49,9 +49,11 @@ Partial Public Class DormidaHorario
                 End If
                 If node.Attributes.GetNamedItem("key").Value = (Me.Name.ToString) & "Color1" Then
                     Me.TopLeftColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    Color1 = node.Attributes.GetNamedItem("value").Value.ToString
                 End If
                 If node.Attributes.GetNamedItem("key").Value = (Me.Name.ToString) & "Color2" Then
                     Me.BottomRightColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    Color2 = node.Attributes.GetNamedItem("value").Value.ToString
                 End If
             End If
         Next
@@ -449,7 +451,9 @@ Partial Public Class DormidaHorario
         ' reads TextBox3.Tag.
         Call Mensaje(funcion.validacion_codigo_tabla_dependiente(Me.cmdGrabar, TextBox3, Label4, "CODDIA", "DIAS", "DESDIA", "NUMDIA", EmpCodigo))
         Dim Existe As Long
-        Existe = funcion.ExecuteScalar("SELECT COUNT(*) AS EXISTE FROM DORMIDAHORARIO WHERE CODDIA = " & CLng(Val(TextBox3.Tag)) & "")
+        Dim Propio As String = ""
+        If Me.cmdGrabar.Text = "&Grabar Mod." Then Propio = " AND CODDORMIDAHORARIO <> " & CLng(Val(TextBox1.Tag))
+        Existe = funcion.ExecuteScalar("SELECT COUNT(*) AS EXISTE FROM DORMIDAHORARIO WHERE CODDIA = " & CLng(Val(TextBox3.Tag)) & Propio)
         ' The duplicate check runs only in edit mode. There, an existing row for the day clears
         ' the field and returns focus, which blocks a second window for that day.
         If Me.cmdGrabar.Enabled = True Then
@@ -479,7 +483,7 @@ Partial Public Class DormidaHorario
             ' Right-click chooses the report order. Only "2" selects tipo 1; any other entry
             ' selects 0, which infCobrador passes to the report data.
             orden = InputBox("Ingrese el orden del reporte" & vbCrLf & "1 Orden Alfabético" & vbCrLf & "2 Orden Numerico")
-            Select Case orden
+            Select Case Val(orden)
                 Case 2
                     tipo = 1
                 Case Else
