@@ -81,10 +81,14 @@ Partial Public Class Egresos
                 End If
             End If
         End If
+        cierreProcesado = True
     End Sub
+
+    Dim cierreProcesado As Boolean
 
     'Cuando se cierra la Pantalla 
     Private Sub Egreso_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+        If cierreProcesado Then Exit Sub
         Dim ValorIG As String
         ValorIG = Label22.Text.Trim
         If ValorIG = "" Then
@@ -316,6 +320,10 @@ Partial Public Class Egresos
             TxtMoneda1.TextoSQL(TxtMoneda1.Text)
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
         Catch
+            TxtMoneda1.DataBindings.Clear()
+            TxtMoneda2.DataBindings.Clear()
+            TxtMoneda1.TextoSQL("")
+            TxtMoneda2.TextoSQL("")
         Finally
             If TxtMoneda1.Text.Length = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & TextBox5.Text & " , por favor ingrese una")
@@ -979,7 +987,7 @@ Partial Public Class Egresos
         If Not cmdGrabar.Enabled Then Exit Sub
         If TextBox2.Text.Trim() <> "" And TextBox3.Text.Trim <> "" Then
             If sentFuncion.Validar_NumCodigo("FP.CODCOMPRA", "FACTURAPAGAR FP INNER JOIN COMPRAS C ON FP.CODCOMPRA = C.CODCOMPRA", "C.NUMCOMPRA = '" & TextBox3.Text.Trim.Replace("'", "''") & "' AND C.CODCOMPROBANTE = " & Val(TextBox2.Tag) & " AND FP.CODEMPRESA = ", Principal.EmpCodigo) Then
-                TextBox3.Tag = sentFuncion.Descripcion_Tabla("CODCOMPRA", "COMPRAS", "NUMCOMPRA", TextBox3.Text.Trim, Principal.EmpCodigo)
+                TextBox3.Tag = sentFuncion.Descripcion_Tabla("CODCOMPRA", "COMPRAS", "CODCOMPROBANTE = " & Val(TextBox2.Tag) & " AND NUMCOMPRA", TextBox3.Text.Trim, Principal.EmpCodigo)
                 Exit Sub
             End If
             Mensaje("Compra no existe o" & vbCrLf & "no posee Pagos Pendientes")
@@ -1309,8 +1317,13 @@ Partial Public Class Egresos
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         If KeyAscii = 13 Then
             If TextBox1.Text = "CHE" And TextBox8.Text = "EFE" Then
+                If TxtMoneda3.Text.Trim() = "" Then
+                    Mensaje("Ingrese un importe")
+                    TxtMoneda3.Focus()
+                    Exit Sub
+                End If
                 importe = CInt(TxtMoneda3.Text)
-                IngresoCheques.TxtMoneda1.Text = importe
+                IngresoCheques.TxtMoneda1.Text = TxtMoneda3.Text
                 IngresoCheques.ShowDialog()
 
                 numcheque = IngresoCheques.TextBox6.Text
