@@ -512,9 +512,10 @@ Partial Public Class EliminarRemisión
             num.ShowDialog()
             numVenta = num.TextBox2.Text
             num.Dispose()
-            If TextBox6.Text.Substring(5, 6) <> numVenta Then
+            If Mid(TextBox6.Text, 6, 6) <> numVenta Then
                 Mensaje("Verifique el Número de factura, Ingrese correctamente!!")
                 TextBox6.Focus()
+                nuevamensaje.Dispose()
                 Return
             End If
             Dim ent As New ConfirmarEntrega
@@ -530,6 +531,7 @@ Partial Public Class EliminarRemisión
             If TextBox4.Text <> numEnt Then
                 Mensaje("Verifique el Número de remisión, Ingrese correctamente!!")
                 TextBox4.Focus()
+                nuevamensaje.Dispose()
                 Return
             End If
 
