@@ -150,7 +150,7 @@ Partial Public Class EliminarVentaBalanza
 
         ' With an empty DirOrigen nothing happens and no message is shown.
         If DirOrigen <> "" Then
-            Dim Msg As New frmMensaje
+            Using Msg As New frmMensaje
             Msg.lblMensaje.Text = "¿Está seguro de eliminar todos los registros?"
             Msg.ShowDialog()
             ' Only a Yes answer deletes; any other result closes without changes.
@@ -161,6 +161,7 @@ Partial Public Class EliminarVentaBalanza
                     Mensaje("Ocurrio un error en el proceso", Nothing)
                 End If
             End If
+            End Using
 
         End If
 
@@ -172,9 +173,14 @@ Partial Public Class EliminarVentaBalanza
         dest = dirDestino
         Dim i As Integer
         Dim archivos() As String
-        ' GetFiles is outside the Try, so a folder that cannot be listed raises out of this
-        ' function instead of returning False.
-        archivos = Directory.GetFiles(dest)
+        ' A folder that cannot be listed shows the error and makes this function return False.
+        Try
+            archivos = Directory.GetFiles(dest)
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Ha ocurrido un error al intentar eliminar los archivos!")
+            EliminarDir = False
+            Exit Function
+        End Try
         For i = 0 To archivos.Length - 1
             Try
                 Dim archivo As String = archivos(i)
