@@ -51,9 +51,11 @@ Partial Public Class Empleado2
                     ' Color.FromName accepts only a known colour name; any other name gives a
                     ' colour that is not a known colour.
                     Me.TopLeftColor.Color = Color.FromName(Config.Attributes.GetNamedItem("value").Value.ToString)
+                    Color1 = Config.Attributes.GetNamedItem("value").Value.ToString
                 End If
                 If Config.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
                     Me.BottomRightColor.Color = Color.FromName(Config.Attributes.GetNamedItem("value").Value.ToString)
+                    Color2 = Config.Attributes.GetNamedItem("value").Value.ToString
                 End If
             End If
         Next
@@ -522,7 +524,7 @@ Partial Public Class Empleado2
     Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
     End Sub
 
-    Private Sub cmdReporte_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub cmdReporte_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdReporte.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Right Then
             Dim Dato As String = InputBox("Ingrese el orden del reporte" & vbNewLine & "1 Orden Alfabético" & vbNewLine & "2 Orden Numerico")
             If Dato = "2" Then
