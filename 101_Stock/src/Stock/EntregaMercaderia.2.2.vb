@@ -43,7 +43,7 @@ Partial Public Class EntregaMercaderia
                     Return False
                 End If
             Else
-                If Val(TextBox14.Text) > Val(TextBox15.Text) Then
+                If Val(TextBox14.Text) > Val(TextBox15.Text) And TextBox15.Text <> "0" Then
                     Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                     TextBox14.Focus()
                     Return False
@@ -61,7 +61,7 @@ Partial Public Class EntregaMercaderia
                     Return False
                 End If
             Else
-                If Val(TextBox16.Text) > Val(TextBox18.Text) Then
+                If Val(TextBox16.Text) > Val(TextBox18.Text) And TextBox18.Text <> "0" Then
                     Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                     TextBox16.Focus()
                     Return False
@@ -252,7 +252,7 @@ Partial Public Class EntregaMercaderia
             Me.cmdGrabar.Enabled = True
             Mensaje(sentFuncion.validacion_codigo_tabla_dependiente(Me.cmdGrabar, TextBox21, Label23, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", Principal.EmpCodigo))
             If Not TextBox21.Tag = 0 Then Label23.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox21.Text, Principal.EmpCodigo)
-            Me.cmdGrabar.Enabled = True
+            Me.cmdGrabar.Enabled = False
         End If
     End Sub
 
