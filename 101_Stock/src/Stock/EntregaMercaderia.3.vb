@@ -110,6 +110,7 @@ Partial Public Class EntregaMercaderia
                 TextBox9.Text = dr.Item("CODIGOBARRA")
                 TextBox10.Text = dr.Item("DESPRODUCTO")
                 TextBox12.Text = dr.Item("CODENTREGA")
+                textoEntrega = TextBox12.Text
                 fechaEntrega = dr.Item("FECHAENTREGA")
                 codVenta = dr.Item("CODVENTA")
                 codUsuario = dr.Item("CODUSUARIO")
@@ -136,7 +137,7 @@ Partial Public Class EntregaMercaderia
             ' stays 0 and the delivery header is left as it was.
             If TIPO = 0 And codUsuario <> 0 Then
                 Label49.Text = sentFuncion.Descripcion_Tabla("DESUSUARIO", "USUARIO", "CODUSUARIO", codUsuario, Principal.EmpCodigo, True)
-                TextBox29.Text = textoEntrega
+                TextBox29.Text = sentFuncion.Descripcion_Tabla("ISNULL(NUMREMISION, '')", "VENTASENTREGA", "CODENTREGA", textoEntrega, Principal.EmpCodigo, True)
                 TextBox30.Text = fechaEntrega
                 ' TextBox35.Tag must already hold the voucher code.
                 TextBox35.Text = sentFuncion.Descripcion_Tabla("NUMTIPOCOMPRO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", TextBox35.Tag, Principal.EmpCodigo, True)
@@ -354,7 +355,7 @@ Partial Public Class EntregaMercaderia
                                            "V.ESTADO =0 " & " AND V.CODEMPRESA = ", "", "", "TC.NUMTIPOCOMPRO", "Tipo Comprobante",
                                            "RTRIM(C.APELLIDO)", "Cliente", "ISNULL(C.RUC,'')", "RUC", "ISNULL(C.NUMCEDULA,'')", "Cédula")
 
-            Dim valor As Object = sentFuncion.ExecuteScalar("SELECT RUC FROM CLIENTES")
+            Dim valor As Object = sentFuncion.Descripcion_Tabla("ISNULL(RUC,'')", "CLIENTES", "CODCLIENTE", TextBox2.Tag, Principal.EmpCodigo, True)
             ' Label19 is looked up by the identifier just written to TextBox2, so TextBox2 must be
             ' set first in both branches.
             If Not valor = "" Then
@@ -366,7 +367,7 @@ Partial Public Class EntregaMercaderia
             End If
 
             TextBox3.Text = sentFuncion.Descripcion_Tabla("RTRIM(NUMTIPOCOMPRO)", "TIPOCOMPROBANTE", "CODCOMPROBANTE", TextBox3.Tag, Principal.EmpCodigo, True)
-            Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "CODCOMPROBANTE", TextBox3.Text, Principal.EmpCodigo, True)
+            Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "CODCOMPROBANTE", TextBox3.Tag, Principal.EmpCodigo, True)
 
             TextBox7.Text = sentFuncion.Descripcion_Tabla("RTRIM(NUMVENDEDOR)", "VENDEDOR", "CODVENDEDOR", TextBox7.Tag, Principal.EmpCodigo, True)
             Label29.Text = sentFuncion.Descripcion_Tabla("RTRIM(DESVENDEDOR)", "VENDEDOR", "NUMVENDEDOR", TextBox7.Text, Principal.EmpCodigo, True)
@@ -379,7 +380,7 @@ Partial Public Class EntregaMercaderia
             ' InvalidCastException. The delivery voucher number is then forced to 21.
             If Not TextBox35.Text = 21 Then
                 TextBox35.Text = 21
-                Label57.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "CODCOMPROBANTE", TextBox35.Text, Principal.EmpCodigo, True)
+                Label57.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox35.Text, Principal.EmpCodigo, True)
             End If
 
             ' A non-zero key means a sale was chosen. TextBox4 first takes the search's number and
@@ -407,7 +408,7 @@ Partial Public Class EntregaMercaderia
         If TextBox3.Text.Length > 0 Then
             If Not TextBox3.Tag = 0 Then
                 Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, Principal.EmpCodigo)
-                If TextBox3.Text = "" Then
+                If Label20.Text = "" Then
                     Mensaje("Este comprobante no tiene un rango de numero asignado")
                     TextBox3.Tag = 0
                     TextBox3.Text = ""
