@@ -46,7 +46,7 @@ Partial Public Class EntregaMercaderia
                     Return False
                 End If
             Else
-                If Val(TextBox14.Text) > Val(TextBox15.Text) Then
+                If Val(TextBox15.Text) <> 0 And Val(TextBox14.Text) > Val(TextBox15.Text) Then
                     Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                     TextBox14.Focus()
                     Return False
@@ -252,7 +252,7 @@ Partial Public Class EntregaMercaderia
             If Not TextBox21.Tag = 0 Then
                 Label23.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox21.Text, EmpCodigo, True)
             End If
-            Me.cmdGrabar.Enabled = True
+            Me.cmdGrabar.Enabled = False
         End If
     End Sub
 
