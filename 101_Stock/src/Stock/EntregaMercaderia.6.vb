@@ -54,7 +54,7 @@ Partial Public Class EntregaMercaderia
                 If cantEntrega > 0 Then
                     detEntrega.Rows(Linea - 1).Item("CantidadEntregada") += cantEntrega
                     Dim suma As Decimal = CDec(detEntrega.Rows(Linea - 1).Item("CantidadEntregada") + cantEntrega)
-                    detEntrega.Rows(Linea - 1).Item("Pendientes") = cantVendida - (detEntrega.Rows(Linea - 1).Item("TotalEntrega") - cantEntregada)
+                    detEntrega.Rows(Linea - 1).Item("Pendientes") = cantPendiente
                     Dim Resta As Decimal = CDec(cantVendida - (detEntrega.Rows(Linea - 1).Item("TotalEntrega") - cantEntregada))
                     Dim valor_x As Decimal = CDec(detEntrega.Rows(Linea - 1).Item("TotalEntrega"))
                     detEntrega.Rows(Linea - 1).Item("TotalEntrega") = cantEntregada + cantEntrega
@@ -200,6 +200,7 @@ Partial Public Class EntregaMercaderia
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
+            e.Handled = True
         Else
             If KeyAscii = 13 Then
                 TextBox30.Focus()
@@ -228,6 +229,7 @@ Partial Public Class EntregaMercaderia
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         If InStr(StringCadena, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
+            e.Handled = True
         Else
 
             If KeyAscii = 13 Then
@@ -293,8 +295,8 @@ Partial Public Class EntregaMercaderia
         If PrintDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' Aquí ha pulsado sobre imprimir
             nomImpresora = PrintDialog1.PrinterSettings.PrinterName
+            Call sentInformes.ImprimirTicketEntrega(nomImpresora, TextBox29.Text.Trim)
         End If
-        Call sentInformes.ImprimirTicketEntrega(nomImpresora, TextBox29.Text.Trim)
     End Sub
 
     Private Sub ImprimirTicket()
@@ -326,7 +328,7 @@ Partial Public Class EntregaMercaderia
 
     Private Sub TextBox30_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox30.Validated
         If cmdGrabar.Enabled Then
-            If TextBox5.Text = "" Then
+            If TextBox30.Text = "" Then
                 Mensaje("La fecha del comprobante no puede quedar en blanco")
                 TextBox30.Focus()
             End If
