@@ -648,7 +648,7 @@ Partial Public Class EntregaMercaderiaRemision
             Case Keys.Up
                 TextBox3.Focus()
             Case Keys.Down
-                TextBox30.Focus()
+                TextBox5.Focus()
         End Select
     End Sub
 
