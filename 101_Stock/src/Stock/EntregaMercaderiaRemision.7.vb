@@ -31,9 +31,14 @@ Partial Public Class EntregaMercaderiaRemision
         '--concatenamos la ruta mas el nombre del esquema: DsBalance.xsd
         FNPath = FNPath & "\DsBalance.xsd"
         '-- llamamos al reporte creado
-        nota.SetDataSource(inf.ImpEntregaMercaderia(FNPath, Principal.EmpCodigo, Principal.EmpDescripcion, Val(TextBox29.Text), TextBox35.Text, Val(TextBox3.Tag), TextBox30.Text))
-        nota.PrintOptions.PrinterName = nomImpresora
-        nota.PrintToPrinter(1, False, 0, 0)
+        Try
+            nota.SetDataSource(inf.ImpEntregaMercaderia(FNPath, Principal.EmpCodigo, Principal.EmpDescripcion, Val(TextBox29.Text), TextBox35.Text, Val(TextBox3.Tag), TextBox30.Text))
+            nota.PrintOptions.PrinterName = nomImpresora
+            nota.PrintToPrinter(1, False, 0, 0)
+        Finally
+            nota.Close()
+            nota.Dispose()
+        End Try
     End Sub
 
     Private Sub cmdBuscar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdBuscar.Click
@@ -483,7 +488,7 @@ Partial Public Class EntregaMercaderiaRemision
 
                     detEntrega.Rows(Linea - 1).Item("CantidadAEntregar") = cantEntrega
                     detEntrega.Rows(Linea - 1).Item("CantidadEntregada") += cantEntrega
-                    detEntrega.Rows(Linea - 1)("Pendientes") = cantVendida - (detEntrega.Rows(Linea - 1)("TotalEntrega") - cantEntregada)
+                    detEntrega.Rows(Linea - 1)("Pendientes") = cantVendida - (cantEntregada + cantEntrega)
 
                     detEntrega.Rows(Linea - 1).Item("TotalEntrega") = cantEntregada + cantEntrega
 
