@@ -41,7 +41,7 @@ Partial Public Class EntregaMercaderiaRemision
     Private Sub TextBox41_Validated(sender As Object, e As EventArgs) Handles TextBox41.Validated
         ' Runs only while saving is enabled.
         If Me.cmdGrabar.Enabled = True Then
-            If Me.TextBox41.Text = "" Then
+            If Me.TextBox41.Text = "" OrElse Not IsNumeric(Me.TextBox41.Text) Then
                 Mensaje("Debe ingresar el precio de flete")
                 ' Focus goes back to the freight field, and TextBox42 keeps its previous value.
                 Me.TextBox41.Focus()
