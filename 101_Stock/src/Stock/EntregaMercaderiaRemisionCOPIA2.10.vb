@@ -250,6 +250,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
 
     Private Sub CalculosOriginal()
         dr = sentEntregaMercaderia.Producto_Ventas(Val(TextBox9.Tag), TextBox1.Text)
+        Try
         If TxtMoneda3.Text = "" Then
             TxtMoneda3.Text = 0
         Else
@@ -303,7 +304,9 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 End If
             End If
         End If
+        Finally
         dr.Close()
+        End Try
 
     End Sub
 
@@ -311,8 +314,10 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
 
         dr = sentEntregaMercaderia.Producto_Ventas(Val(TextBox9.Tag), TextBox1.Text)
         Dim cantElab As Decimal
+        Try
         If TxtMoneda3.Text = "" Then
             TxtMoneda3.Text = 0
+            Exit Sub
         Else
             Do While dr.Read
                 TxtMoneda3.Text = dr("CANTIDADVENTA")
@@ -367,7 +372,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 detEntrega.Rows(Linea - 1)("CantidadAEntregar") = cantElab
                 detEntrega.Rows(Linea - 1)("CantidadEntregada") = cantElab
                 detEntrega.Rows(Linea - 1)("Pendientes") = 0
-                detEntrega.Rows(Linea - 1)("TotalEntrega") = cantEntregada + cantEntrega
+                detEntrega.Rows(Linea - 1)("TotalEntrega") = cantEntregada + cantElab
             Else
                 detEntrega.Rows(Linea - 1)("CantidadAEntregar") = cantEntrega
                 detEntrega.Rows(Linea - 1)("CantidadEntregada") = detEntrega.Rows(Linea - 1)("CantidadEntregada") + cantEntrega
@@ -375,7 +380,9 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 detEntrega.Rows(Linea - 1)("TotalEntrega") = cantEntregada + cantEntrega
             End If
         End If
+        Finally
         dr.Close()
+        End Try
 
     End Sub
 
@@ -427,6 +434,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
     Private Sub TextBox41_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox41.Validated
         If cmdGrabar.Enabled = True Then
             If TextBox41.Text = "" Then Exit Sub
+            If Not IsNumeric(TextBox41.Text) Then Exit Sub
             If Convert.ToInt32(CDec(TextBox41.Text)) = CDec(TextBox41.Text) Then
                 TextBox42.Text = System.Math.Round((CDec(TextBox41.Text) / 11), 0)
             Else
