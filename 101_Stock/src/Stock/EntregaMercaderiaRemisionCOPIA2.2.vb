@@ -293,6 +293,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                     limpiarDetalle()
                     detEntrega.Rows.Clear()
                     TextBox4.Focus()
+                    dr.Close()
                     ' Exit Sub still runs the Finally block, so the grid is rebound.
                     Exit Sub
                 End If
@@ -322,7 +323,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
         limpiarDetalle()
 
         Try
-            For I = 0 To detEntrega.Rows.Count - 1
+            For I = 0 To dt2.Rows.Count - 1
                 TextBox9.Tag = dt2.Rows(I)("CODPRODUCTO")
                 TextBox9.Text = dt2.Rows(I)("CODIGOBARRA")
                 TextBox10.Text = dt2.Rows(I)("DESPRODUCTO")
@@ -339,7 +340,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 Dim stockActual As Decimal
                 stockActual = ValidarCantidad(Val(TextBox9.Tag), TextBox17.Tag, TxtMoneda3.Text)
 
-                Cantidad = detEntrega.Rows(I)("CANTIDAD")
+                Cantidad = CDec(dt2.Rows(I)("CANTIDADVENTA"))
 
                 stockActual = ValidarCantidad(Val(TextBox9.Tag), TextBox17.Tag, TxtMoneda3.Text)
 
