@@ -87,9 +87,14 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
             detEntrega.Rows(nrofilas - 1)!Eliminado = 0
             detEntrega.Rows(nrofilas - 1)!CodProducto = sentFuncion.Validar_Tabla("CODPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, Principal.EmpCodigo, True)
             ' CLng throws if TextBox1 or the CodProducto just looked up cannot be read as a whole
-            ' number. In that case the row already added stays in detEntrega without its remaining
-            ' fields or its detEntregaDetVentas partner.
-            aux = sentEntregaMercaderia.Producto_TotalEnt(CLng(TextBox1.Text), CLng(detEntrega.Rows(nrofilas - 1)!CodProducto), Principal.EmpCodigo)
+            ' number. In that case the row already added is taken out of detEntrega again and the
+            ' error is passed on, so both detail tables keep the same rows.
+            Try
+                aux = sentEntregaMercaderia.Producto_TotalEnt(CLng(TextBox1.Text), CLng(detEntrega.Rows(nrofilas - 1)!CodProducto), Principal.EmpCodigo)
+            Catch
+                detEntrega.Rows.Remove(fila)
+                Throw
+            End Try
             ' Dots are turned into commas, so a result of "12.5" is written as "12,5".
             TxtMoneda1.Text = aux.Replace(".", ",")
             detEntrega.Rows(nrofilas - 1)!TotalEntrega = TxtMoneda1.Text
