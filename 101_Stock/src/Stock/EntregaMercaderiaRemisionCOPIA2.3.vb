@@ -469,7 +469,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
         End If
 
         If keyAscii = 42 Then
-            Buscar_Tabla_Ultimo("TIPOCOMPROBANTE", "DESCOMPROBANTE", "CODCOMPROBANTE", "NUMTIPOCOMPRO", "Comprobante", "CODCOMPROBANTE IN (SELECT DISTINCT CODCOMPROBANTE FROM VENTAS) OR CODCOMPROBANTE IN (SELECT DISTINCT CODCOMPROBANTE FROM TRANFERENCIA) AND " & Principal.EmpCodigo & " = ", "", "", "", "", "", "", "", "", "", "")
+            Buscar_Tabla_Ultimo("TIPOCOMPROBANTE", "DESCOMPROBANTE", "CODCOMPROBANTE", "NUMTIPOCOMPRO", "Comprobante", "(CODCOMPROBANTE IN (SELECT DISTINCT CODCOMPROBANTE FROM VENTAS) OR CODCOMPROBANTE IN (SELECT DISTINCT CODCOMPROBANTE FROM TRANFERENCIA)) AND " & Principal.EmpCodigo & " = ", "", "", "", "", "", "", "", "", "", "")
             If Not Campo_clave_tablas = 0 Then
                 TextBox3.Tag = Campo_clave_tablas
                 TextBox3.Text = Campo_numero_tablas
