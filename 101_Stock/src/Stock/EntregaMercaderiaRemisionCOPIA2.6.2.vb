@@ -404,7 +404,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
     Private Sub TextBox6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox6.KeyDown
         Select Case e.KeyCode
             Case Keys.Up : TextBox4.Focus()
-            Case Keys.Down : TextBox6.Focus()
+            Case Keys.Down : TextBox29.Focus()
         End Select
     End Sub
     Private Sub TextBox17_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox17.KeyDown
