@@ -138,7 +138,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
         Dim ruta As String
         Dim sentFuncion As New Funcion.Sistema
         Dim sentInforme As New SentInformes.Informes
-        Dim impNotaEntrega As Object
+        Dim impNotaEntrega As Object = New Reportes.impNotaRemisionActual
         For r = 1 To 3
             ruta = sentFuncion.AppPath
             Try
