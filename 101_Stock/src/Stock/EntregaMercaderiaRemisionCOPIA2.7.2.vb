@@ -464,7 +464,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 ' branch.
                 TextBox37.Tag = sentFuncion.Descripcion_Tabla("CODSUCURSAL", "SUCURSAL", "NUMSUCURSAL", Campo_clave_tablas, EmpCodigo)
                 TextBox37.Text = sentFuncion.Descripcion_Tabla("NUMSUCURSAL", "SUCURSAL", "NUMSUCURSAL", Campo_clave_tablas, EmpCodigo)
-                Label59.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", Campo_clave_tablas, EmpCodigo)
+                Label59.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "NUMSUCURSAL", Campo_clave_tablas, EmpCodigo)
             End If
         End If
         If KeyAscii = 0 Then
