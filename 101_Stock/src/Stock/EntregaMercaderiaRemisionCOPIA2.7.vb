@@ -55,8 +55,9 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
 
     End Sub
     Function validaciones() As Boolean
-        ' Only the line and category pairs are compared here. An empty side skips the check.
-        If TextBox14.Text.Trim.Length <> 0 And TextBox15.Text.Trim.Length <> 0 Then
+        ' Only the line and category pairs are compared here. An empty side, or an upper bound of
+        ' "0" (no bound, as ArmarConsulta reads it), skips the check.
+        If TextBox14.Text.Trim.Length <> 0 And TextBox15.Text.Trim.Length <> 0 And TextBox15.Text <> "0" Then
             ' Numeric pairs compare by value. Otherwise they compare as text, where "9" sorts
             ' after "10".
             If IsNumeric(TextBox14.Text) = True And IsNumeric(TextBox15.Text) = True Then
@@ -74,7 +75,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
             End If
         End If
 
-        If TextBox16.Text.Trim.Length <> 0 And TextBox18.Text.Trim.Length <> 0 Then
+        If TextBox16.Text.Trim.Length <> 0 And TextBox18.Text.Trim.Length <> 0 And TextBox18.Text <> "0" Then
             If IsNumeric(TextBox16.Text) = True And IsNumeric(TextBox18.Text) = True Then
                 If Val(TextBox16.Text) > Val(TextBox18.Text) Then
                     Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
@@ -102,9 +103,9 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
             Catch ex As Exception
                 MsgBox(ex.ToString)
             End Try
+            ' Runs only when validation passed, and after the report.
+            Call limpiar_informe()
         End If
-        ' Runs whether validation passed or failed, and after the report.
-        Call limpiar_informe()
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
