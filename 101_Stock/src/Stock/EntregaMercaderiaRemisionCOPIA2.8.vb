@@ -357,7 +357,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
             Me.cmdGrabar.Enabled = True
             Mensaje(sentFuncion.validacion_codigo_tabla_dependiente(Me.cmdGrabar, TextBox21, Label23, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", Principal.EmpCodigo))
             If Not TextBox21.Tag = 0 Then Label23.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox21.Text, Principal.EmpCodigo, True)
-            Me.cmdGrabar.Enabled = True
+            Me.cmdGrabar.Enabled = False
         End If
     End Sub
 
