@@ -455,14 +455,14 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                             nomImpresora = dr.Item("impresora")
                         Loop
                     Catch ex As Exception
-
+                        Mensaje(ex.Message)
                     Finally
                         ' The reader is closed in Finally, so it is released even when reading
                         ' fails.
                         dr.Close()
                     End Try
                 Catch ex As Exception
-
+                    Mensaje(ex.Message)
                 End Try
             End If
             If nomImpresora = "" Then
@@ -528,12 +528,12 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                             nomImpresora = dr.Item("impresora")
                         Loop
                     Catch ex As Exception
-
+                        Mensaje(ex.Message)
                     Finally
                         dr.Close()
                     End Try
                 Catch ex As Exception
-
+                    Mensaje(ex.Message)
                 End Try
             End If
             If nomImpresora = "" Then
