@@ -148,9 +148,8 @@ Partial Public Class EntregaMercaderia
                 ' A zero or negative entry leaves the row unchanged.
                 If cantEntrega > 0 Then
                     detEntrega.Rows(Linea - 1).Item("CantidadEntregada") = detEntrega.Rows(Linea - 1).Item("CantidadEntregada") + cantEntrega
-                    ' Must run before TotalEntrega is overwritten on the next line, because it
-                    ' reads the old total.
-                    detEntrega.Rows(Linea - 1).Item("Pendientes") = cantVendida - (detEntrega.Rows(Linea - 1).Item("TotalEntrega") - cantEntregada)
+                    ' Pending is the sold quantity minus the earlier deliveries and this one.
+                    detEntrega.Rows(Linea - 1).Item("Pendientes") = cantVendida - (cantEntregada + cantEntrega)
                     detEntrega.Rows(Linea - 1).Item("TotalEntrega") = cantEntregada + cantEntrega
                 End If
             End If
