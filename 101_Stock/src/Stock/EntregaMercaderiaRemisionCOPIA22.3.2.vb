@@ -424,6 +424,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
             End If
             If nomImpresora = "" Then
                 Mensaje("No ha seleccionado una impresora")
+                msg.Dispose()
                 Exit Sub
             Else
                 Me.PrintReport(nomImpresora)
