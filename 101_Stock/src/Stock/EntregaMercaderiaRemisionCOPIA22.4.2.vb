@@ -33,6 +33,8 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
         If estado_aprobado = "APROBADO" Then
             retorno.lblMensaje.Text = "La Remision que esta deseando eliminar se encuentra con estado APROBADO en la SET" + vbNewLine +
             " No se puede eliminar"
+            retorno.ShowDialog()
+            retorno.Dispose()
         Else
             retorno.lblMensaje.Text = "¿Desea eliminar las entregas de este comprobante,se borrará todo el historial?"
             ' The dialog is modal, and only Yes goes on to the delete.
@@ -230,7 +232,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
     End Sub
     ''' <summary>
     ''' Loads the header for the code in parametro_busqueda by writing it into TextBox1 first. The
-    ''' assignment to valor needs TextBox1 to hold a whole number, or the conversion throws.
+    ''' assignment to valor reads TextBox1 as a number, and empty text reads as 0.
     ''' </summary>
     Private Sub AsignarDataBindsBuscar(ByVal parametro_busqueda As Long)
         LimpiarDatabinds()
@@ -238,7 +240,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
         dsMoverVentas.Dispose()
         dsMoverVentas.Clear()
         Dim valor As Integer
-        valor = TextBox1.Text
+        valor = Val(TextBox1.Text)
         TextBox1.Text = parametro_busqueda
         dsMoverVentas = sentEntregaMercaderiaManualDE.DsRecorrerDescripcion_Remision(TextBox1.Text.Trim, Principal.EmpCodigo)
         TextBox17.DataBindings.Add(New Binding("Tag", dsMoverVentas, "Table.CODSUCURSAL"))
