@@ -110,8 +110,8 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
     Sub CargarVentasConfig()
         Try
 
-            ' Errors are swallowed. If the read fails, ControlLimite and StockNegativo keep their
-            ' earlier values.
+            ' Errors are shown to the user. If the read fails, ControlLimite and StockNegativo keep
+            ' their earlier values.
             dr2 = sentEntregaMercaderia.BuscarConfiguracion(EmpCodigo)
             Try
 
@@ -123,10 +123,13 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
 
                 End While
             Catch
+                Throw
             Finally
                 dr2.Close()
             End Try
-        Catch : End Try
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Remision")
+        End Try
 
     End Sub
 
@@ -608,7 +611,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
         ' The "*" lookup opens only if "*" is in StringCadena, because a rejected key is already 0
         ' here.
         If KeyAscii = 42 Then
-            Buscar_Tabla_Ultimo("TIPOCOMPROBANTE", "DESCOMPROBANTE", "CODCOMPROBANTE", "NUMTIPOCOMPRO", "Comprobante", "CODCOMPROBANTE IN (SELECT DISTINCT CODCOMPROBANTE FROM VENTAS) OR CODCOMPROBANTE IN (SELECT DISTINCT CODCOMPROBANTE FROM TRANFERENCIA) AND " & EmpCodigo & " = ", "", "", "", "", "", "", "", "", "", "")
+            Buscar_Tabla_Ultimo("TIPOCOMPROBANTE", "DESCOMPROBANTE", "CODCOMPROBANTE", "NUMTIPOCOMPRO", "Comprobante", "(CODCOMPROBANTE IN (SELECT DISTINCT CODCOMPROBANTE FROM VENTAS) OR CODCOMPROBANTE IN (SELECT DISTINCT CODCOMPROBANTE FROM TRANFERENCIA)) AND " & EmpCodigo & " = ", "", "", "", "", "", "", "", "", "", "")
             ' A key of 0 means nothing was picked, so TextBox3 keeps its values.
             If Campo_clave_tablas <> 0 Then
                 Me.TextBox3.Tag = Campo_clave_tablas
