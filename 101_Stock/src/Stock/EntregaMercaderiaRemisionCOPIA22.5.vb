@@ -678,7 +678,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
 
                 TextBox37.Tag = Descripcion_Tabla("CODSUCURSAL", "SUCURSAL", "NUMSUCURSAL", MdBuscador.Campo_clave_tablas, EmpCodigo, True)
                 TextBox37.Text = Descripcion_Tabla("NUMSUCURSAL", "SUCURSAL", "NUMSUCURSAL", MdBuscador.Campo_clave_tablas, EmpCodigo, True)
-                Label59.Text = Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", MdBuscador.Campo_clave_tablas, EmpCodigo, True)
+                Label59.Text = Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "NUMSUCURSAL", MdBuscador.Campo_clave_tablas, EmpCodigo, True)
 
             End If
 
