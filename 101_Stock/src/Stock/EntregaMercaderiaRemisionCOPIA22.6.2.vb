@@ -429,6 +429,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                     Mensaje("Este comprobante ya fue facturado, no se puede entregar")
                     TextBox4.Text = ""
                     TextBox4.Focus()
+                    If dr IsNot Nothing Then dr.Close()
                     Exit Sub
                 End If
 
@@ -439,6 +440,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                     Mensaje("Este comprobante uya no existe dentro de las TRANSFERENCIAS")
                     TextBox4.Text = ""
                     TextBox4.Focus()
+                    If dr IsNot Nothing Then dr.Close()
                     Exit Sub
 
                 End If
@@ -577,6 +579,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                     Mensaje("Este comprobante se encuentra anulado, no se puede entregar")
                     TextBox4.Text = ""
                     TextBox4.Focus()
+                    If dr IsNot Nothing Then dr.Close()
                     Exit Sub
                 End If
             ElseIf transf = 1 Then
@@ -586,6 +589,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                     Mensaje("Este comprobante se encuentra anulado, no se puede entregar")
                     TextBox4.Text = ""
                     TextBox4.Focus()
+                    If dr IsNot Nothing Then dr.Close()
                     Exit Sub
                 End If
             End If
