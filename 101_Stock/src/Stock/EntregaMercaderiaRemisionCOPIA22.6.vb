@@ -18,13 +18,15 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                 Dim val2 As Integer
                 val2 = CInt(sentFuncion.ExecuteScalar("SELECT  CODCOMPROBANTE FROM TIPOCOMPROBANTE TC WHERE EXISTS (SELECT DISTINCT CODCOMPROBANTE FROM TRANFERENCIA T WHERE T.CODCOMPROBANTE = TC.CODCOMPROBANTE ) AND TC.CODCOMPROBANTE = " & Me.TextBox3.Tag))
                 Me.Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", Me.TextBox3.Text, EmpCodigo, True)
-                If Me.TextBox3.Text = "" Then
+                If Me.Label20.Text = "" Then
                     Mensaje("Este comprobante no tiene un rango de numero asignado")
                     Me.TextBox3.Tag = 0
                     Me.TextBox3.Text = ""
                     Me.Label20.Text = ""
                     Me.TextBox3.Focus()
                 End If
+                venta = 0
+                transf = 0
                 If val > 0 Then
                     venta = 1
                 ElseIf val2 > 0 Then
@@ -103,6 +105,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                 If venta = 1 Then
                     estadoVen = sentFuncion.Validar_Tabla("ESTADO", "VENTAS", "CODVENTA", existeCompro, EmpCodigo, True)
                     If estadoVen = 1 Then
+                        If Me.dr IsNot Nothing Then Me.dr.Close()
                         Mensaje("Este comprobante ya fue facturado, no se puede entregar")
                         Me.TextBox4.Text = ""
                         Me.TextBox4.Focus()
@@ -111,6 +114,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                 Else
                     estadoVen = sentFuncion.Validar_Tabla("NUMTRANSFERENCIA", "TRANFERENCIA", "CODTRANSFERENCIA", existeCompro, EmpCodigo, True)
                     If estadoVen = 0 Then
+                        If Me.dr IsNot Nothing Then Me.dr.Close()
                         Mensaje("Este comprobante uya no existe dentro de las TRANSFERENCIAS")
                         Me.TextBox4.Text = ""
                         Me.TextBox4.Focus()
@@ -130,6 +134,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                         End While
                         dr.Close()
                     Else
+                        dr.Close()
                         lbRetorno = False
                     End If
                 ElseIf transf = 1 Then
@@ -144,6 +149,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                         End While
                         dr.Close()
                     Else
+                        dr.Close()
                         lbRetorno = False
                     End If
                 End If
