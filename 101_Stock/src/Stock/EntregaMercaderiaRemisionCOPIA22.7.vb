@@ -91,6 +91,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
             TextBox33.Text = ""
             Label54.Text = ""
             TextBox33.Focus()
+            Exit Sub
         Else
             'traer la descripcion del Chofer
             Me.Label54.Text = sentFuncion.Descripcion_Tabla("DESCHOFER", "CHOFERES", "CODCHOFER", CStr(TextBox33.Tag), EmpCodigo, True)
@@ -182,11 +183,12 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                             Principal.nomImpresora = dr.Item("impresora")
                         End While
                     Catch ex As Exception
+                        Mensaje(ex.Message)
                     Finally
                         dr.Close()
                     End Try
                 Catch ex As Exception
-
+                    Mensaje(ex.Message)
                 End Try
             End If
 
@@ -243,11 +245,12 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                             Principal.nomImpresora = dr.Item("impresora")
                         End While
                     Catch ex As Exception
+                        Mensaje(ex.Message)
                     Finally
                         dr.Close()
                     End Try
                 Catch ex As Exception
-
+                    Mensaje(ex.Message)
                 End Try
             End If
             If Principal.nomImpresora = "" Then
@@ -292,6 +295,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
 
         If nomImpresora = "" Then
             Mensaje("No existe impresora asignada para la impresion")
+            miInforme.Dispose()
             Exit Sub
         End If
 
@@ -362,6 +366,8 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
             End If
         Else
             Mensaje("No existe impresora asignada para la impresion")
+            miInforme.Dispose()
+            miInforme2.Dispose()
             Exit Sub
         End If
 
@@ -375,6 +381,8 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
             miInforme.PrintToPrinter(1, False, 0, 0)
         End If
 
+        miInforme.Dispose()
+        miInforme2.Dispose()
     End Sub
 
     Private Sub cmdBuscar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdBuscar.Click
