@@ -474,7 +474,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                 txt_totalRem.Text = Math.Round(CantidadAcumulada, 0)
             Next
         Catch ex As Exception
-
+            Mensaje("Error al cargar el detalle de la venta: " & ex.Message)
         Finally
         End Try
     End Sub
@@ -507,12 +507,12 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
 
     Private Sub Fecha2_Validated(sender As Object, e As EventArgs) Handles Fecha2.Validated
 
-        If Not Fecha2.FechaCadena = "" And Me.Tag = 3 Then
-            If CDate(Fecha2.FechaCadena) < CDate(Me.TextBox30.Text) Then
+        If Not Fecha2.FechaCadena = "" Then
+            If Me.Tag = 3 AndAlso CDate(Fecha2.FechaCadena) < CDate(Me.TextBox30.Text) Then
                 Mensaje("La fecha termino no puede ser menro a la fecha inicio")
                 Fecha2.Focus()
             End If
-            If Not CDate(Fecha2.FechaCadena).Month = CDate(Me.TextBox30.Text).Month Then
+            If Me.Tag = 3 AndAlso Not CDate(Fecha2.FechaCadena).Month = CDate(Me.TextBox30.Text).Month Then
                 Mensaje("La fecha termino no puede ser distinto al mes")
                 Fecha2.Focus()
             End If
