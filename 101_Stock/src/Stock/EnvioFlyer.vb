@@ -265,10 +265,9 @@ Partial Friend Class EnvioFlyer
 
             For Each correo In emails
                 If sentFuncion.IsValidEmail(correo) Then
-                    ' List.Contains compares case-sensitively and Option Compare Text does not
-                    ' apply to it, so addresses that differ only in case are both kept and both
-                    ' mailed.
-                    If Not mailsValidos.Contains(correo) Then
+                    ' Addresses are compared ignoring case, so one that differs only in case
+                    ' from an earlier address is kept once and mailed once.
+                    If Not mailsValidos.Exists(Function(m) String.Equals(m, correo, StringComparison.OrdinalIgnoreCase)) Then
                         ' A customer counts as having mail only when one of its addresses is new
                         ' to the list. If all its valid addresses already came from earlier rows,
                         ' it lands in sinCorreos. Two rows sharing one EMAIL and nothing else give
@@ -318,6 +317,7 @@ Partial Friend Class EnvioFlyer
             Label2.Text = sentFuncion.Descripcion_Tabla("DESVENDEDOR", "VENDEDOR", "NUMVENDEDOR", TextBox1.Text, EmpCodigo, True)
         Else
             Mensaje("Codigo no existe...Verifique!!!")
+            TextBox1.Tag = Nothing
             Label2.Text = ""
 
         End If
@@ -505,8 +505,8 @@ Partial Friend Class EnvioFlyer
         End If
 
         ' Both ends are inclusive, and the comparison includes the time of day. A FECHAHASTA that
-        ' parses to midnight already counts as passed at any later moment of that date.
-        If pnormal < fechaDesde OrElse pnormal > fechaHasta Then
+        ' parses to midnight counts as valid for the whole of that date.
+        If pnormal < fechaDesde OrElse (pnormal > fechaHasta AndAlso (fechaHasta.TimeOfDay <> TimeSpan.Zero OrElse pnormal.Date > fechaHasta)) Then
             Mensaje("El flyer no está dentro del rango de validez (" & fechaDesde.ToShortDateString() & " al " & fechaHasta.ToShortDateString() & "). No se enviará el correo.")
             Exit Sub
         End If
@@ -521,9 +521,9 @@ Partial Friend Class EnvioFlyer
             respuesta.ShowDialog()
 
             If respuesta.DialogResult = DialogResult.Yes Then
-                ' The task completes when EnvioCorreoDesdeDB returns, since that method awaits
-                ' nothing. respuesta is disposed only after the whole send.
-                Await Task.Run(Sub() EnvioCorreoDesdeDB(PictureBox1, asunto))
+                ' EnvioCorreoDesdeDB awaits nothing, so it runs to the end on the UI thread
+                ' before returning. respuesta is disposed only after the whole send.
+                EnvioCorreoDesdeDB(PictureBox1, asunto)
             End If
 
             respuesta.Dispose()
@@ -534,7 +534,7 @@ Partial Friend Class EnvioFlyer
     End Sub
 
     ''' <summary>
-    ''' Any failure not caught inside ends in the outer empty Catch with no message. The log is
+    ''' Any failure not caught inside ends in the outer Catch, which shows a message. The log is
     ''' written only when the loop over addresses finishes.
     ''' </summary>
     Public Async Sub EnvioCorreoDesdeDB(ByVal pic As PictureBox, ByVal asu As String)
@@ -636,7 +636,7 @@ Partial Friend Class EnvioFlyer
             File.WriteAllText(rutaArchivo, sb.ToString(), Encoding.UTF8)
             MsgBox("Envío finalizado: " & enviados & " enviados, " & noEnviados & " con error.")
         Catch ex As Exception
-
+            Mensaje("Error en el envío de correo: " & ex.Message)
         End Try
 
 
