@@ -195,10 +195,13 @@ Partial Public Class ErroresDeposito
     Private Sub MakeDataSetErrores()
         dgErrores.DataSource = Nothing
         Dim NewFila As DataRow
+        ' Stores 1 when the product appears in this sale's VENTASDETALLE lines, otherwise 0.
+        Dim enFactura As Boolean = CBool(Principal.funcion.ExecuteScalar("SELECT CASE WHEN COUNT(*)>0 THEN 1 ELSE 0 END FROM" & vbNewLine & _
+                                                              "VENTASDETALLE WHERE CODVENTA =" & CLng(Me.Tag) & _
+                                                              " AND CODPRODUCTO =" & Val(txtNumProducto.Tag)))
 
         ' Mode 0 always appends a new row, even when the product is already listed. Any other mode
-        ' updates every row whose CODPRODUCTO matches the Tag, not only the row at LineaDetalle.
-        ' If the product was changed after picking a row, nothing is updated.
+        ' updates the row at LineaDetalle only, including its product.
         If estadoDetalle = 0 Then
 
             NewFila = dtErrores.NewRow
@@ -210,15 +213,16 @@ Partial Public Class ErroresDeposito
             NewFila.Item("CANTIDAD") = Val(txtCantidad.Text)
             NewFila.Item("DESPRODUCTO") = lblDesproducto.Text.Trim
             NewFila.Item("DESCRIPCION") = txtDescripcion.Text.Trim
-            ' Stores 1 when the product appears in this sale's VENTASDETALLE lines, otherwise 0.
-            NewFila.Item("ENFACTURA") = CBool(Principal.funcion.ExecuteScalar("SELECT CASE WHEN COUNT(*)>0 THEN 1 ELSE 0 END FROM" & vbNewLine & _
-                                                              "VENTASDETALLE WHERE CODVENTA =" & CLng(Me.Tag) & _
-                                                              " AND CODPRODUCTO =" & Val(txtNumProducto.Tag)))
+            NewFila.Item("ENFACTURA") = enFactura
             dtErrores.Rows.Add(NewFila)
 
         Else
             For i As Integer = 0 To dtErrores.Rows.Count - 1
-                If dtErrores.Rows(i).Item("CODPRODUCTO") = txtNumProducto.Tag Then
+                If i = LineaDetalle Then
+                    dtErrores.Rows(i).Item("CODPRODUCTO") = txtNumProducto.Tag
+                    dtErrores.Rows(i).Item("CODIGOBARRA") = txtNumProducto.Text.Trim
+                    dtErrores.Rows(i).Item("DESPRODUCTO") = lblDesproducto.Text.Trim
+                    dtErrores.Rows(i).Item("ENFACTURA") = enFactura
                     dtErrores.Rows(i).Item("CANTIDAD") = Val(txtCantidad.Text)
                     dtErrores.Rows(i).Item("DESCRIPCION") = txtDescripcion.Text.Trim
                 End If
@@ -278,7 +282,7 @@ Partial Public Class ErroresDeposito
             hti = dg.HitTest(e.X, e.Y)
 
             dgErrores.Select(hti.Row)
-            posicion = dg.CurrentRowIndex
+            posicion = dtErrores.Rows.IndexOf(dtErrores.DefaultView(dg.CurrentRowIndex).Row)
             cargarLinea(posicion)
             estadoDetalle = 2
         Catch ex As Exception
