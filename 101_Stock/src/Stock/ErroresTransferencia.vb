@@ -165,9 +165,10 @@ Partial Public Class ErroresTransferencia
 
     Private Sub txtCantidad_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCantidad.KeyPress
         Dim Tecla As Short = Asc(e.KeyChar)
-        ' Val reads only "." as a decimal point and ignores spaces. For example, "2.5" gives 2.5,
-        ' "1,5" gives 1 and "1 2" gives 12.
-        Dim Caracter As String = "0123456789*.," & ChrW(Keys.Back) & ChrW(Keys.Enter) & " "
+        ' Val reads only "." as a decimal point and ignores spaces ("1,5" would give 1 and "1 2"
+        ' 12), so a typed comma becomes "." and spaces are refused.
+        Dim Caracter As String = "0123456789*.," & ChrW(Keys.Back) & ChrW(Keys.Enter)
+        If e.KeyChar = ","c Then e.KeyChar = "."c
         If InStr(Caracter, e.KeyChar) = 0 Then
             e.Handled = True
         End If
@@ -210,6 +211,10 @@ Partial Public Class ErroresTransferencia
     Private Sub MakeDataSetErrores()
         Dim rowDetalle As DataRow
         dgErrores.DataSource = Nothing
+        ' ENFACTURA records whether the product appears in VENTASDETALLE with CODVENTA equal
+        ' to the form's Tag.
+        Dim enFactura As Boolean = CBool(funcion.ExecuteScalar("SELECT CASE WHEN COUNT(*)>0 THEN 1 ELSE 0 END FROM" & vbCrLf & _
+                                "VENTASDETALLE WHERE CODVENTA =" & CLng(Val(Me.Tag)) & " AND CODPRODUCTO =" & CLng(Val(txtNumProducto.Tag))))
 
         If estadoDetalle = 0 Then
             rowDetalle = dtErrores.NewRow()
@@ -218,16 +223,17 @@ Partial Public Class ErroresTransferencia
             rowDetalle.Item("CANTIDAD") = Val(txtCantidad.Text)
             rowDetalle.Item("DESPRODUCTO") = lblDesproducto.Text.Trim
             rowDetalle.Item("DESCRIPCION") = txtDescripcion.Text.Trim
-            ' ENFACTURA records whether the product appears in VENTASDETALLE with CODVENTA equal
-            ' to the form's Tag.
-            rowDetalle.Item("ENFACTURA") = CBool(funcion.ExecuteScalar("SELECT CASE WHEN COUNT(*)>0 THEN 1 ELSE 0 END FROM" & vbCrLf & _
-                                "VENTASDETALLE WHERE CODVENTA =" & CLng(Val(Me.Tag)) & " AND CODPRODUCTO =" & CLng(Val(txtNumProducto.Tag))))
+            rowDetalle.Item("ENFACTURA") = enFactura
             dtErrores.Rows.Add(rowDetalle)
         Else
-            ' In edit mode, every row with the loaded CODPRODUCTO is updated, not only the clicked
-            ' row. The product code itself cannot change in this mode.
+            ' In edit mode, only the clicked row at LineaDetalle is updated, including its
+            ' product.
             For i = 0 To dtErrores.Rows.Count - 1
-                If dtErrores.Rows(i).Item("CODPRODUCTO") = txtNumProducto.Tag Then
+                If i = LineaDetalle Then
+                    dtErrores.Rows(i).Item("CODPRODUCTO") = txtNumProducto.Tag
+                    dtErrores.Rows(i).Item("CODIGOBARRA") = txtNumProducto.Text.Trim
+                    dtErrores.Rows(i).Item("DESPRODUCTO") = lblDesproducto.Text.Trim
+                    dtErrores.Rows(i).Item("ENFACTURA") = enFactura
                     dtErrores.Rows(i).Item("CANTIDAD") = Val(txtCantidad.Text)
                     dtErrores.Rows(i).Item("DESCRIPCION") = txtDescripcion.Text.Trim
                 End If
@@ -243,8 +249,7 @@ Partial Public Class ErroresTransferencia
 
             If estadoDetalle = 2 Then
                 dgErrores.DataSource = Nothing
-                ' LineaDetalle is the grid's current row index, used directly as the position in
-                ' Rows.
+                ' LineaDetalle is the position in Rows of the row loaded by the last grid click.
                 dtErrores.Rows.RemoveAt(LineaDetalle)
                 dgErrores.DataSource = dtErrores
             End If
@@ -283,7 +288,7 @@ Partial Public Class ErroresTransferencia
             ' A click outside the data rows gives a hit row of -1. Any exception here is
             ' discarded.
             dgErrores.Select(hti.Row)
-            xLinea = dg.CurrentRowIndex
+            xLinea = dtErrores.Rows.IndexOf(CType(dg.BindingContext(dg.DataSource, dg.DataMember).Current, DataRowView).Row)
             cargarLinea(xLinea)
             ' Edit mode is set only after cargarLinea succeeds, so a failed click leaves the
             ' previous mode in place.
@@ -308,13 +313,14 @@ Partial Public Class ErroresTransferencia
     Private Sub cmdAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAceptar.Click
         Dim db As New SentControlador.SentControlador
         ' The whole table is saved, including rows loaded from the service. The form closes
-        ' whether or not the save succeeded, so unsaved lines are dropped.
+        ' only when the save succeeded.
         If db.InsertarErroresControladorTransferencia(Me.Tag, Principal.SucCodigo, _
                                      Principal.EmpCodigo, Principal.UsuCodigo, _
                                      dtErrores) = True Then
             Mensaje("Registro guardado correctamente", Nothing)
         Else
             Mensaje("Registro no guardado", Nothing)
+            Exit Sub
         End If
 
         Me.Dispose()
