@@ -203,10 +203,10 @@ Partial Public Class Debitos_FacturacionElectronica
 
         ' This keeps only the digits before the comma and drops the decimals, so 1500,75 becomes
         ' 1500.
-        Dim CantidadEntera3 As String = CStr(cantidad).IndexOf(",")
+        Dim CantidadEntera3 As String = (CStr(cantidad) & ",").IndexOf(",")
         cantidad = CStr(cantidad).Substring(0, CantidadEntera3)
 
-        Dim CantidadEntera4 As String = CStr(precio).IndexOf(",")
+        Dim CantidadEntera4 As String = (CStr(precio) & ",").IndexOf(",")
         precio = CStr(precio).Substring(0, CantidadEntera4)
 
 
