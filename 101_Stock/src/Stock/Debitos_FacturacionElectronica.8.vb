@@ -166,6 +166,7 @@ Partial Public Class Debitos_FacturacionElectronica
                         NumericUpDown1.Select(0, 3)
                     End If
                     Panel1.Visible = True
+                    Exit Sub
                 Else
 
                     MakeTotalesCobranza2()
@@ -355,6 +356,7 @@ Partial Public Class Debitos_FacturacionElectronica
             Else
                 vde.ProcesarDocumentoElectronicoSincrono(CodVenta, True)
             End If
+            rpt.Dispose()
         End If
 
     End Function
