@@ -180,10 +180,10 @@ Partial Public Class DebitosMod
         Cantidad = CStr(Cantidad).Replace(".", ",")
         Monto = CStr(Monto).Replace(".", ",")
 
-        indice = CStr(Monto).IndexOf(",")
+        indice = (CStr(Monto) & ",").IndexOf(",")
         Monto = CStr(Monto).Substring(0, indice)
 
-        indice2 = CStr(Cantidad).IndexOf(",")
+        indice2 = (CStr(Cantidad) & ",").IndexOf(",")
         Cantidad = CStr(Cantidad).Substring(0, indice2)
 
         ' Each product code has its own pair of quantity and price boxes. Codes that are not
