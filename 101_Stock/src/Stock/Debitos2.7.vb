@@ -144,6 +144,7 @@ Partial Public Class Debitos2
                     NumericUpDown1.Select(0, 3)
                 End If
                 Panel1.Visible = True
+                Exit Sub
             Else
                 MakeTotalesCobranza2()
                 Dim stotcobra As Decimal = TxtMoneda14.Text

@@ -93,6 +93,7 @@ Partial Public Class DebitosMod
                     NumericUpDown1.Select(0, 3)
                 End If
                 Panel1.Visible = True
+                Exit Sub
             Else
 
             End If
