@@ -33,7 +33,7 @@ Partial Public Class DescuentoProducto
         Me.Refresh()
         'Actualizamos la variable de color
         Color1 = TopLeftColor.Color.Name.ToString
-        ' Colours are kept by name so Configuraciones can restore them with Color.FromName.
+        ' Colours are kept by name, a custom colour by its ARGB hex, so AColor restores either.
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
     ''' <summary>
@@ -99,10 +99,10 @@ Partial Public Class DescuentoProducto
                 End If
 
                 If childnode.Attributes.GetNamedItem("key").Value = "DescuentoProductoColor1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(childnode.Attributes.GetNamedItem("value").Value.ToString())
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(childnode.Attributes.GetNamedItem("value").Value.ToString())
                 End If
                 If childnode.Attributes.GetNamedItem("key").Value = "DescuentoProductoColor2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(childnode.Attributes.GetNamedItem("value").Value.ToString())
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(childnode.Attributes.GetNamedItem("value").Value.ToString())
                 End If
 
             End If
