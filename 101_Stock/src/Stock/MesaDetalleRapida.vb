@@ -414,7 +414,6 @@ Partial Public Class MesaDetalleRapida
             txtFocus.Text = "agregarNuevoDetalle()"
             Dim codPresupuesto As Long = funcion.Validar_Tabla("CODPRESUPUESTO", "PRESUPUESTOVENTAS", "ESTADO = 0 AND CODCLIENTE", CStr(Me.FlatComboBox1.SelectedValue), CStr(EmpCodigo))
             If Not Me.presupuesto.ActualizarPresupuestoGeneradoParaMesa(codPresupuesto, UsuCodigo, EmpCodigo, Me.TxtMoneda7.TxtMonedaBase, Me.TxtMoneda8.Tag, Me.TxtMoneda11.Tag, Me.TxtMoneda10.TxtMonedaBase, 0, dtDetalle, 1) Then
-                dtDetalle.Clear()
                 MsgBox("No se puede actualizar la Mesa " & Me.FlatComboBox1.GetItemText(Me.FlatComboBox1.SelectedItem), MsgBoxStyle.Critical, "Gestión rápida de Mesas")
             Else
                 MsgBox("Pedido registrado en la mesa " & Me.FlatComboBox1.GetItemText(Me.FlatComboBox1.SelectedItem), MsgBoxStyle.OkOnly, "Gestión rápida de Mesas")
@@ -583,7 +582,7 @@ Partial Public Class MesaDetalleRapida
         Dim cadena As String = resultado.ToString()
 
         If cadena.Length > 18 Then
-            cadena = cadena.Substring(19, 6).Trim()
+            cadena = cadena.Substring(19, Math.Min(6, cadena.Length - 19)).Trim()
 
 
         End If
