@@ -873,15 +873,16 @@ Partial Public Class MesaDetalle
         If Ret < 1 Then
             MessageBox.Show("Conexión fallida: COM2")
             TxtMoneda3.Text = ""
+            Exit Sub
         End If
 
         Dim sbPeso As New System.Text.StringBuilder
         sbPeso.Append(_LePeso)
         Dim peso As String
         peso = sbPeso.ToString
-        ' Substring(19, 6) needs a reply of at least 25 characters. A reply of 19 to 24 characters
-        ' throws here. Replies of 18 characters or fewer are parsed whole.
-        If peso.Length > 18 Then peso = peso.Substring(19, 6).Trim
+        ' Up to six characters from the 20th are kept. Replies of 18 characters or fewer are parsed
+        ' whole.
+        If peso.Length > 18 Then peso = peso.Substring(19, Math.Min(6, peso.Length - 19)).Trim
         Dim peso_ As Decimal
         Try
             ' Parsing uses the current culture. A failed parse shows the error and leaves the
