@@ -395,6 +395,7 @@ Partial Public Class DevolucionFE
             .TextBox51.Tag = funcion.Validar_Tabla("CODFORCOBRO", "TIPOFORMACOBRO", "NUMFORCOBRO", "NC", EmpCodigo)
             If .TextBox51.Tag = 0 Then
                 Mensaje("Debe definir la Forma de Cobro NC para la Nota de Crédito", WinPopup1)
+                .Dispose()
                 Return False
             End If
             .TextBox51.Text = "NC"
@@ -463,6 +464,7 @@ Partial Public Class DevolucionFE
             .TextBox51.Tag = funcion.Validar_Tabla("CODFORCOBRO", "TIPOFORMACOBRO", "NUMFORCOBRO", "NC", EmpCodigo)
             If .TextBox51.Tag = 0 Then
                 Mensaje("Debe definir la Forma de Cobro NC para la Nota de Crédito", WinPopup1)
+                .Dispose()
                 Return False
             End If
             .TextBox51.Text = "NC"
