@@ -191,7 +191,7 @@ Partial Public Class DevolucionNeta
                 If a = "bin" Then reporte = reporte.Substring(0, reporte.Length - 4)
             Finally
             End Try
-            Dim crystal As New ReportDocument
+            Dim crystal As ReportDocument
 
 
             reporte = reporte & "\DsBalance.xsd"
@@ -326,8 +326,8 @@ Partial Public Class DevolucionNeta
         objcobrocliente.TxtMoneda6.Text = TxtMoneda2.Text
         objcobrocliente.TxtMoneda4.Text = importe
         objcobrocliente.TextBox10.Tag = sentFuncion.Validar_Tabla("CODCOBRADOR", "CLIENTES", "NUMCLIENTE", TextBox2.Text, EmpCodigo)
-        objcobrocliente.TextBox10.Text = sentFuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", TextBox10.Tag, EmpCodigo)
-        objcobrocliente.Label16.Text = sentFuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", TextBox2.Text, EmpCodigo)
+        objcobrocliente.TextBox10.Text = sentFuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", objcobrocliente.TextBox10.Tag, EmpCodigo)
+        objcobrocliente.Label16.Text = sentFuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", objcobrocliente.TextBox10.Text, EmpCodigo)
 
 
         objcobrocliente.TextBox26.Visible = True
@@ -396,8 +396,8 @@ Partial Public Class DevolucionNeta
         objcobrocliente.TxtMoneda6.Text = TxtMoneda2.Text
         objcobrocliente.TxtMoneda4.Text = importe
         objcobrocliente.TextBox10.Tag = sentFuncion.Validar_Tabla("CODCOBRADOR", "CLIENTES", "NUMCLIENTE", TextBox2.Text, EmpCodigo)
-        objcobrocliente.TextBox10.Text = sentFuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", TextBox10.Tag, EmpCodigo)
-        objcobrocliente.Label16.Text = sentFuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", TextBox2.Text, EmpCodigo)
+        objcobrocliente.TextBox10.Text = sentFuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", objcobrocliente.TextBox10.Tag, EmpCodigo)
+        objcobrocliente.Label16.Text = sentFuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", objcobrocliente.TextBox10.Text, EmpCodigo)
 
 
         objcobrocliente.TextBox26.Visible = True
@@ -465,8 +465,8 @@ Partial Public Class DevolucionNeta
         objcobroautomatico.TxtMoneda6.Text = TxtMoneda2.Text
         objcobroautomatico.TxtMoneda4.Text = importe
         objcobroautomatico.TextBox10.Tag = sentFuncion.Validar_Tabla("CODCOBRADOR", "CLIENTES", "NUMCLIENTE", TextBox2.Text, EmpCodigo)
-        objcobroautomatico.TextBox10.Text = sentFuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", TextBox10.Tag, EmpCodigo)
-        objcobroautomatico.Label16.Text = sentFuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", TextBox2.Text, EmpCodigo)
+        objcobroautomatico.TextBox10.Text = sentFuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", objcobroautomatico.TextBox10.Tag, EmpCodigo)
+        objcobroautomatico.Label16.Text = sentFuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", objcobroautomatico.TextBox10.Text, EmpCodigo)
 
 
         objcobroautomatico.TextBox26.Visible = True
