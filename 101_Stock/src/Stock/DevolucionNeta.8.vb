@@ -68,6 +68,7 @@ Partial Public Class DevolucionNeta
                             txtPrecio.Text = Math.Round(precioProducto * cotizacionVenta / cotizacionMoneda, candecimales)
                             precio = CType(txtPrecio.Text, Decimal)
                             fase = 5
+                            Exit For
                         End If
                     Case 4
                         If detPrecio.Rows(i)("codtipocliente") = tipoCliente And detPrecio.Rows(i)("codmoneda") = TextBox16.Tag Then
@@ -76,6 +77,7 @@ Partial Public Class DevolucionNeta
                             txtPrecio.Text = Math.Round(precioProducto * cotizacionVenta / cotizacionMoneda, candecimales)
                             precio = CType(txtPrecio.Text, Decimal)
                             fase = 5
+                            Exit For
                         End If
                     Case 5
                         If detPrecio.Rows(i)("codtipocliente") = tipoCliente Then
