@@ -187,13 +187,13 @@ Partial Public Class DevolucionFE
 
 
         ' IncluirIva is fixed at 1, so the taxed amount is treated as tax-included and the tax is
-        ' taken out. Example: Gravada 1100, Iva 100 and discounts 50 give a net of 1050.
+        ' taken out. Example: Gravada 1100, Iva 100 and taxed discounts 50 give a net of 1050.
         If IncluirIva = 1 Then
             SubTotalNeto = TotalGravada - TotalIva
         Else
             SubTotalNeto = TotalGravada
         End If
-        SubTotalNeto = SubTotalNeto + SubTotalBruto
+        SubTotalNeto = SubTotalNeto + descuentogra
 
         SubTotalNeto = Math.Round(SubTotalNeto, Candecimales)
         StrNum = SubTotalNeto
