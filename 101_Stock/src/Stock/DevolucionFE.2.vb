@@ -63,10 +63,10 @@ Partial Public Class DevolucionFE
         For Each docNodo In doc.Item("configuration").Item("Usuario")
             If docNodo.Name = "add" Then
                 If docNodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    Me.TopLeftColor.Color = Color.FromName(docNodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(docNodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If docNodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    Me.BottomRightColor.Color = Color.FromName(docNodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(docNodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
