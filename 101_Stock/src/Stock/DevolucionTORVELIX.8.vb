@@ -235,10 +235,10 @@ Partial Public Class DevolucionTORVELIX
                             End If
                         End If
                     Else
-                        ' Only the outstanding balance is applied here, and it is not divided by
-                        ' the factor, unlike the invoice branch. The remainder goes to a receipt
+                        ' Only the outstanding balance is applied here, divided back by the
+                        ' factor as in the invoice branch. The remainder goes to a receipt
                         ' below.
-                        importe = totalsaldo
+                        importe = totalsaldo / CDec(TxtMoneda1.Text)
                         If Me.Tag = "AplicaciónFactura" Then
                             If aplicaCuentaCorriente(importe) Then
                                 importeFactura = TxtMoneda1.Text
