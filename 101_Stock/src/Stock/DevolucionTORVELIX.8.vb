@@ -343,8 +343,8 @@ Partial Public Class DevolucionTORVELIX
         frm.TxtMoneda4.Text = importe
         ' The collector is taken from the seller number in TextBox13.
         frm.TextBox10.Tag = funcion.Validar_Tabla("CODCOBRADOR", "VENDEDOR", "NUMVENDEDOR", TextBox13.Text, EmpCodigo)
-        frm.TextBox10.Text = funcion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", TextBox10.Tag, EmpCodigo)
-        frm.Label16.Text = funcion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "CODCOBRADOR", TextBox10.Tag, EmpCodigo)
+        frm.TextBox10.Text = funcion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", frm.TextBox10.Tag, EmpCodigo)
+        frm.Label16.Text = funcion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "CODCOBRADOR", frm.TextBox10.Tag, EmpCodigo)
 
         frm.TextBox26.Visible = True
         frm.TextBox27.Visible = True
@@ -422,8 +422,8 @@ Partial Public Class DevolucionTORVELIX
         frm.TxtMoneda6.Text = Me.TxtMoneda2.Text
         frm.TxtMoneda4.Text = importe
         frm.TextBox10.Tag = funcion.Validar_Tabla("CODCOBRADOR", "VENDEDOR", "NUMVENDEDOR", TextBox13.Text, EmpCodigo)
-        frm.TextBox10.Text = funcion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", TextBox10.Tag, EmpCodigo)
-        frm.Label16.Text = funcion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "CODCOBRADOR", TextBox10.Tag, EmpCodigo)
+        frm.TextBox10.Text = funcion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", frm.TextBox10.Tag, EmpCodigo)
+        frm.Label16.Text = funcion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "CODCOBRADOR", frm.TextBox10.Tag, EmpCodigo)
 
         frm.TextBox26.Visible = True
         frm.TextBox27.Visible = True
@@ -497,8 +497,8 @@ Partial Public Class DevolucionTORVELIX
         frm.TxtMoneda6.Text = Me.TxtMoneda2.Text
         frm.TxtMoneda4.Text = importe
         frm.TextBox10.Tag = funcion.Validar_Tabla("CODCOBRADOR", "VENDEDOR", "NUMVENDEDOR", TextBox13.Text, EmpCodigo)
-        frm.TextBox10.Text = funcion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", TextBox10.Tag, EmpCodigo)
-        frm.Label16.Text = funcion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "CODCOBRADOR", TextBox10.Tag, EmpCodigo)
+        frm.TextBox10.Text = funcion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", frm.TextBox10.Tag, EmpCodigo)
+        frm.Label16.Text = funcion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "CODCOBRADOR", frm.TextBox10.Tag, EmpCodigo)
 
         frm.TextBox26.Visible = True
         frm.TextBox27.Visible = True
