@@ -441,8 +441,10 @@ Partial Public Class DevolucionTORVELIX
         frm.Grabar()
 
         If Val(frm.TextBox1.Text) > 0 Then
+            frm.Dispose()
             Return True
         Else
+            frm.Dispose()
             Return False
         End If
 
@@ -515,8 +517,10 @@ Partial Public Class DevolucionTORVELIX
         frm.Grabar()
 
         If Val(frm.TextBox1.Text) > 0 Then
+            frm.Dispose()
             Return True
         Else
+            frm.Dispose()
             Return False
         End If
 
