@@ -150,7 +150,7 @@ Partial Public Class NotaCredito
                             End If
                         End If
                     Else
-                        Importe = totalsaldo
+                        Importe = totalsaldo / TxtMoneda1.Text
                         If Me.Tag = "AplicaciónFactura" Then
                             respuesta = aplicaCuentaCorriente(Importe)
                             If respuesta = True Then
