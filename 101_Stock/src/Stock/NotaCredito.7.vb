@@ -292,8 +292,8 @@ Partial Public Class NotaCredito
         frm.TxtMoneda4.Text = importe
 
         frm.TextBox10.Tag = sentfuncion.Validar_Tabla("CODCOBRADOR", "CLIENTES", "NUMCLIENTE", Me.TextBox2.Text, Principal.EmpCodigo)
-        frm.TextBox10.Text = sentfuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", Me.TextBox10.Tag, Principal.EmpCodigo)
-        frm.Label16.Text = sentfuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", Me.TextBox2.Text, Principal.EmpCodigo)
+        frm.TextBox10.Text = sentfuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", frm.TextBox10.Tag, Principal.EmpCodigo)
+        frm.Label16.Text = sentfuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", frm.TextBox10.Text, Principal.EmpCodigo)
 
         frm.TextBox26.Visible = True
         frm.TextBox27.Visible = True
@@ -398,8 +398,8 @@ Partial Public Class NotaCredito
         frm.TxtMoneda4.Text = importe
 
         frm.TextBox10.Tag = sentfuncion.Validar_Tabla("CODCOBRADOR", "CLIENTES", "NUMCLIENTE", Me.TextBox2.Text, Principal.EmpCodigo)
-        frm.TextBox10.Text = sentfuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", Me.TextBox10.Tag, Principal.EmpCodigo)
-        frm.Label16.Text = sentfuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", Me.TextBox2.Text, Principal.EmpCodigo)
+        frm.TextBox10.Text = sentfuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", frm.TextBox10.Tag, Principal.EmpCodigo)
+        frm.Label16.Text = sentfuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", frm.TextBox10.Text, Principal.EmpCodigo)
 
         frm.TextBox26.Visible = True
         frm.TextBox27.Visible = True
@@ -482,8 +482,8 @@ Partial Public Class NotaCredito
         frm.TxtMoneda4.Text = importe
 
         frm.TextBox10.Tag = sentfuncion.Validar_Tabla("CODCOBRADOR", "CLIENTES", "NUMCLIENTE", Me.TextBox2.Text, Principal.EmpCodigo)
-        frm.TextBox10.Text = sentfuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", Me.TextBox10.Tag, Principal.EmpCodigo)
-        frm.Label16.Text = sentfuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", Me.TextBox2.Text, Principal.EmpCodigo)
+        frm.TextBox10.Text = sentfuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", frm.TextBox10.Tag, Principal.EmpCodigo)
+        frm.Label16.Text = sentfuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", frm.TextBox10.Text, Principal.EmpCodigo)
 
         frm.TextBox26.Visible = True
         frm.TextBox27.Visible = True
@@ -558,8 +558,8 @@ Partial Public Class NotaCredito
         frm.TxtMoneda4.Text = importe
 
         frm.TextBox10.Tag = sentfuncion.Validar_Tabla("CODCOBRADOR", "CLIENTES", "NUMCLIENTE", Me.TextBox2.Text, Principal.EmpCodigo)
-        frm.TextBox10.Text = sentfuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", Me.TextBox10.Tag, Principal.EmpCodigo)
-        frm.Label16.Text = sentfuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", Me.TextBox2.Text, Principal.EmpCodigo)
+        frm.TextBox10.Text = sentfuncion.Descripcion_Tabla("NUMCOBRADOR", "COBRADOR", "CODCOBRADOR", frm.TextBox10.Tag, Principal.EmpCodigo)
+        frm.Label16.Text = sentfuncion.Descripcion_Tabla("RTRIM(DESCOBRADOR)", "COBRADOR", "NUMCOBRADOR", frm.TextBox10.Text, Principal.EmpCodigo)
 
         frm.TextBox26.Visible = True
         frm.TextBox27.Visible = True
