@@ -23,7 +23,7 @@ Partial Public Class Devolucion_Telveza
         Me.Refresh()
 
         ' The colour names are kept so they can be written back and later rebuilt with
-        ' Color.FromName.
+        ' AColor.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
 
@@ -415,10 +415,10 @@ Partial Public Class Devolucion_Telveza
                     End If
                 End If
                 If xmlNodo.Attributes.GetNamedItem("key").Value = "DevolucionColor1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(xmlNodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(xmlNodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If xmlNodo.Attributes.GetNamedItem("key").Value = "DevolucionColor2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(xmlNodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(xmlNodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
