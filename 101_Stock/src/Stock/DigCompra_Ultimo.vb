@@ -212,7 +212,9 @@ Partial Public Class DigCompra_Ultimo
 
         PictureBox1.DataBindings.Clear()
         PictureBox1.Tag = ""
+        If Not PictureBox1.Image Is Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = Nothing
+        If Not MemoryFile Is Nothing Then MemoryFile.Close()
         Try
             dtImagen = SentCompras.DsRecorrerImagen_Asignar_IMAGEN(TextBox9.Text)
         Catch ex As Exception
