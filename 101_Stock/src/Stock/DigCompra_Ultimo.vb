@@ -110,10 +110,10 @@ Partial Public Class DigCompra_Ultimo
                         ConfigNodo.Attributes.GetNamedItem("value").Value = "0"
                     End If
                 End If
-                If (ConfigNodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString() + "Color1") Then
+                If (ConfigNodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString() + "Color1") AndAlso Not (Me.Color1 Is Nothing) Then
                     ConfigNodo.Attributes.GetNamedItem("value").Value = Me.Color1
                 End If
-                If (ConfigNodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString() + "Color2") Then
+                If (ConfigNodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString() + "Color2") AndAlso Not (Me.Color2 Is Nothing) Then
                     ConfigNodo.Attributes.GetNamedItem("value").Value = Me.Color2
                 End If
             End If
