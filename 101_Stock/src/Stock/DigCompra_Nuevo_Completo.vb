@@ -455,37 +455,37 @@ Partial Public Class DigCompra_Nuevo_Completo
     Private Sub MakeDataStyle()
         Dim TableStyle As New DataGridTableStyle
         Dim ColumnStyle As New DataGridTextBoxColumn
-        TableStyle.MappingName = "detCompra"
+        TableStyle.MappingName = "DETALLE"
         TableStyle.AlternatingBackColor = Color.LightGray
         TableStyle.AllowSorting = False
         ColumnStyle = New DataGridTextBoxColumn
-        ColumnStyle.MappingName = "Codigo"
+        ColumnStyle.MappingName = "CODIGOBARRA"
         ColumnStyle.HeaderText = "Codigo"
         ColumnStyle.Width = 90
         TableStyle.GridColumnStyles.Add(ColumnStyle)
         ColumnStyle = New DataGridTextBoxColumn
-        ColumnStyle.MappingName = "Descripcion"
+        ColumnStyle.MappingName = "DESPRODUCTO"
         ColumnStyle.HeaderText = "Descripción"
         ColumnStyle.Width = Width - 385
         TableStyle.GridColumnStyles.Add(ColumnStyle)
         ColumnStyle = New DataGridTextBoxColumn
-        ColumnStyle.MappingName = "Cantidad"
+        ColumnStyle.MappingName = "CANTIDADCOMPRA"
         ColumnStyle.HeaderText = "Cantidad"
         ColumnStyle.Width = 70
         TableStyle.GridColumnStyles.Add(ColumnStyle)
         ColumnStyle = New DataGridTextBoxColumn
-        ColumnStyle.MappingName = "CostoBruto"
+        ColumnStyle.MappingName = "PRECIOUNITARIO"
         ColumnStyle.HeaderText = "Costo"
         ColumnStyle.Width = 70
         TableStyle.GridColumnStyles.Add(ColumnStyle)
         ColumnStyle = New DataGridTextBoxColumn
-        ColumnStyle.MappingName = "Exenta"
-        ColumnStyle.HeaderText = "Exenta"
+        ColumnStyle.MappingName = "IVA"
+        ColumnStyle.HeaderText = "IVA"
         ColumnStyle.Width = 75
         TableStyle.GridColumnStyles.Add(ColumnStyle)
         ColumnStyle = New DataGridTextBoxColumn
-        ColumnStyle.MappingName = "Gravada"
-        ColumnStyle.HeaderText = "Gravada"
+        ColumnStyle.MappingName = "TOTAL"
+        ColumnStyle.HeaderText = "Total"
         ColumnStyle.Width = 80
         TableStyle.GridColumnStyles.Add(ColumnStyle)
         TableStyle.SelectionBackColor = Color.PaleGreen
