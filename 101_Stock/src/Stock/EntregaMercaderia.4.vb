@@ -28,9 +28,8 @@ Partial Public Class EntregaMercaderia
                 TextBox4.Text = nroComprobante
                 codVenta = TextBox3.Tag
                 existeCompro = sentFuncion.Validar_Tabla("CODVENTA", "VENTAS", "NUMVENTA", Me.TextBox4.Text, Principal.EmpCodigo & " AND NROTIMBRADO = '" & Replace(nroTimbrado, "'", "''") & "' " & " AND CODCOMPROBANTE = " & codVenta & " ", True)
-                TextBox4.Text = existeCompro
+                TextBox1.Text = existeCompro
                 TextBox5.Text = sentFuncion.Descripcion_Tabla("CONVERT(VARCHAR(10),FECHAVENTA,103)", "VENTAS", "CODVENTA", existeCompro, Principal.EmpCodigo, True)
-                dr = sentEntregaMercaderia.drDetalleVentas3(Val(TextBox1.Text), 1)
                 Try
                     TextBox29.Text = ""
                     '****MODIFICACION 05.06.2013******
@@ -50,6 +49,7 @@ Partial Public Class EntregaMercaderia
                     End Try
                 Catch
                 End Try
+                dr = sentEntregaMercaderia.drDetalleVentas3(Val(TextBox1.Text), 1)
 
                 While dr.Read()
                     If dr.Item("CANTIDADVENTA") = dr.Item("CANTIDADENTREGADA") Then
@@ -67,7 +67,7 @@ Partial Public Class EntregaMercaderia
                         NroVenta = TextBox1.Text
                         Call AsignarDataBindsBuscar(NroVenta, 1)
                         If cmdGrabar.Text = "&Grabar" Then
-                            TextBox5.Text = Format(Now, "dd/MM/yyyy")
+                            TextBox30.Text = Format(Now, "dd/MM/yyyy")
                         End If
                         Call DeshabilitarBotones()
                         CheckBox1.Focus()
