@@ -32,7 +32,8 @@ Partial Public Class EntregaMercaderia
 
     ''' <summary>
     ''' Checks that each "from" value is not greater than its "to" value: line (TextBox14/15) and
-    ''' category (TextBox16/18). If either side of a pair is blank, that pair is not checked.
+    ''' category (TextBox16/18). If either side of a pair is blank, or a numeric "to" is 0 (no
+    ''' upper limit), that pair is not checked.
     ''' </summary>
     Function validaciones() As Boolean
         If TextBox14.Text.Trim.Length <> 0 And TextBox15.Text.Trim.Length <> 0 Then
@@ -61,7 +62,7 @@ Partial Public Class EntregaMercaderia
                     Return False
                 End If
             Else
-                If Val(TextBox16.Text) > Val(TextBox18.Text) Then
+                If Val(TextBox18.Text) <> 0 And Val(TextBox16.Text) > Val(TextBox18.Text) Then
                     Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                     TextBox16.Focus()
                     Return False
