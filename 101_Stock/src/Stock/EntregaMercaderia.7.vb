@@ -123,12 +123,12 @@ Partial Public Class EntregaMercaderia
             Dim cant As Long = 0
             Dim cantNoEntregada As Long = 0
             Dim codcuenta As Long
-            ' The document type code in TextBox3.Tag narrows only the existence check below.
+            ' The document type code in TextBox3.Tag narrows the existence check and the sale code below.
             codcuenta = TextBox3.Tag
             existeCompro = sentFuncion.Validar_Tabla("CODVENTA", "VENTAS", "NUMVENTA", TextBox4.Text, EmpCodigo & " AND CODCOMPROBANTE = " & codcuenta & " ")
-            ' TextBox1 gets the sale code matched by number and company alone. That code drives
+            ' TextBox1 gets the sale code matched by number, company and document type. That code drives
             ' the detail read, which happens before the existence check.
-            TextBox1.Text = sentFuncion.Validar_Tabla("CODVENTA", "VENTAS", "NUMVENTA", TextBox4.Text, EmpCodigo)
+            TextBox1.Text = sentFuncion.Validar_Tabla("CODVENTA", "VENTAS", "NUMVENTA", TextBox4.Text, EmpCodigo & " AND CODCOMPROBANTE = " & codcuenta & " ")
             dr = sentEntregaMercaderia.drDetalleVentas(Val(TextBox1.Text))
             With dr
                 Do While .Read()
