@@ -300,6 +300,8 @@ Partial Public Class EntregaMercaderia
         rpt.PrintOptions.PrinterName = nomImpresora
         ' Prints one copy, not collated. Start and end page 0 mean all pages.
         rpt.PrintToPrinter(1, False, 0, 0)
+        rpt.Close()
+        rpt.Dispose()
     End Sub
 
     Private Sub cmdBuscar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdBuscar.Click
