@@ -140,39 +140,26 @@ Partial Public Class EntregaMercaderiaRemision
             myDataSet.Tables.Add(DetEntregaVentas)
         End If
 
-        ' Edit mode here uses the same EstadoDetalle and Linea that CargarLinea sets for
-        ' dgDetalle, not Linea_2. Clearing them here also ends a pending edit in MakeDataSet.
-        If EstadoDetalle = 2 Then
-            DetEntregaVentas.Rows(Linea - 1)("CodEntrega") = TextBox28.Text 'clave Foranea
-            ' The branch code goes in the Tag and the description in the Text. CargarLinea2
-            ' restores them the same way.
-            DetEntregaVentas.Rows(Linea - 1)("CodSucursal") = TextBox27.Tag
-            DetEntregaVentas.Rows(Linea - 1)("DesSucursal") = TextBox27.Text
-            DetEntregaVentas.Rows(Linea - 1)("FechaEntrega") = TextBox26.Text
-            DetEntregaVentas.Rows(Linea - 1)("CantidadEntregada") = TxtMoneda9.Text
-            DetEntregaVentas.Rows(Linea - 1)("NumRemision") = TextBox34.Text
-            DetEntregaVentas.Rows(Linea - 1)("NumReparto") = TextBox36.Text
-            Linea = 0
-            EstadoDetalle = 0
-        Else
-            Dim tnl As Integer = DetEntregaVentas.Rows.Count + 1
-            Dim DataRow2 As System.Data.DataRow
-            DataRow2 = DetEntregaVentas.NewRow()
-            DataRow2("Ent") = tnl
+        ' Rows are only appended here: CargarDetalleVenta refills a new DetEntregaVentas from the
+        ' database, so the edit state of dgDetalle (EstadoDetalle, Linea) is neither used nor cleared.
+        Dim tnl As Integer = DetEntregaVentas.Rows.Count + 1
+        Dim DataRow2 As System.Data.DataRow
+        DataRow2 = DetEntregaVentas.NewRow()
+        DataRow2("Ent") = tnl
 
 
-            DetEntregaVentas.Rows.Add(DataRow2)
+        DetEntregaVentas.Rows.Add(DataRow2)
 
-            'valores
-            DetEntregaVentas.Rows(tnl - 1)("CodEntrega") = TextBox28.Text 'clave Foranea
-            DetEntregaVentas.Rows(tnl - 1)("CodSucursal") = TextBox27.Tag
-            DetEntregaVentas.Rows(tnl - 1)("DesSucursal") = TextBox27.Text
-            DetEntregaVentas.Rows(tnl - 1)("FechaEntrega") = TextBox26.Text
-            DetEntregaVentas.Rows(tnl - 1)("CantidadEntregada") = TxtMoneda9.Text
-            DetEntregaVentas.Rows(tnl - 1)("NumRemision") = TextBox34.Text
-            DetEntregaVentas.Rows(tnl - 1)("NumReparto") = TextBox36.Text
-
-        End If
+        'valores
+        DetEntregaVentas.Rows(tnl - 1)("CodEntrega") = TextBox28.Text 'clave Foranea
+        ' The branch code goes in the Tag and the description in the Text. CargarLinea2
+        ' restores them the same way.
+        DetEntregaVentas.Rows(tnl - 1)("CodSucursal") = TextBox27.Tag
+        DetEntregaVentas.Rows(tnl - 1)("DesSucursal") = TextBox27.Text
+        DetEntregaVentas.Rows(tnl - 1)("FechaEntrega") = TextBox26.Text
+        DetEntregaVentas.Rows(tnl - 1)("CantidadEntregada") = TxtMoneda9.Text
+        DetEntregaVentas.Rows(tnl - 1)("NumRemision") = TextBox34.Text
+        DetEntregaVentas.Rows(tnl - 1)("NumReparto") = TextBox36.Text
 
     End Sub
 
@@ -560,15 +547,6 @@ Partial Public Class EntregaMercaderiaRemision
             TextBox9.Focus()
             Exit Sub
         End If
-        ' If either pending or delivered is blank, all three quantity boxes are set to 0, and the
-        ' line is stored with zero quantities.
-        If TxtMoneda4.Text = "" Or TxtMoneda2.Text = "" Then
-            TxtMoneda4.Text = 0
-            TxtMoneda2.Text = 0
-            TxtMoneda3.Text = 0
-        End If
-
-
         If TxtMoneda2.Text = "" Then
 
             Call Mensaje("Ingrese la candidad entregada")
@@ -577,6 +555,13 @@ Partial Public Class EntregaMercaderiaRemision
             Exit Sub
         End If
 
+        ' If pending is blank, all three quantity boxes are set to 0, and the line is stored with
+        ' zero quantities.
+        If TxtMoneda4.Text = "" Then
+            TxtMoneda4.Text = 0
+            TxtMoneda2.Text = 0
+            TxtMoneda3.Text = 0
+        End If
 
         ' The row is built before binding so that the table is already in myDataSet when it is
         ' assigned to the grid. The style is reapplied every time.
