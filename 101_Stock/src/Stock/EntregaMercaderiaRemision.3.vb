@@ -150,7 +150,7 @@ Partial Public Class EntregaMercaderiaRemision
                     End Try
 
                 Catch exe As Exception
-
+                    Mensaje(exe.Message)
                 End Try
 
 
@@ -225,8 +225,8 @@ Partial Public Class EntregaMercaderiaRemision
                 Mensaje("Ingrese un Chofer")
                 TextBox33.Focus()
             Else
-                If sentFuncion.Validar_NumCodigo("NUMREMISION", "VENTASENTREGA", "NUMREMISION = '" & TextBox29.Text.Trim & "' " & _
-                                   " AND FECHAENTREGA = '" & TextBox30.Text & "' and CODSUCURSAL = " & SucCodigo & _
+                If sentFuncion.Validar_NumCodigo("NUMREMISION", "VENTASENTREGA", "NUMREMISION = '" & LiteralSql(TextBox29.Text.Trim) & "' " & _
+                                   " AND FECHAENTREGA = '" & LiteralSql(TextBox30.Text) & "' and CODSUCURSAL = " & SucCodigo & _
                                    " and CODEMPRESA = ", EmpCodigo) Then
                     Mensaje("El número de Remisión generado ya existe")
                 Else
@@ -243,6 +243,7 @@ Partial Public Class EntregaMercaderiaRemision
                     Else
                         Dim TotalCantEntregada As Decimal = 0
 
+                        Dim detOriginal As System.Data.DataTable = detEntrega.Copy()
                         'DETALLE
                         For i = 0 To detEntrega.Rows.Count - 1
                             Dim codMonedaBase As Long = sentFuncion.Validar_Tabla("CODMONEDA", "MONEDA", "PRIORIDAD", "1", EmpCodigo, True)
@@ -251,7 +252,7 @@ Partial Public Class EntregaMercaderiaRemision
                             If Not codMonedaBase = CodMonedaProd Then
                                 Dim aps As String = Cadenas.Reemplazar(sentFuncion.Descripcion_Tabla("FACTORVENTA", "COTIZACION",
                                         "FECHAMOVIMIENTO = (select max(FECHAMOVIMIENTO) as maximo from COTIZACION where" &
-                                        " CODEMPRESA  = " & EmpCodigo & " and CODMONEDA = " & CodMonedaProd & " and FECHAMOVIMIENTO <= '" & TextBox5.Text & "')" &
+                                        " CODEMPRESA  = " & EmpCodigo & " and CODMONEDA = " & CodMonedaProd & " and FECHAMOVIMIENTO <= '" & LiteralSql(TextBox5.Text) & "')" &
                                         " and CODMONEDA", CodMonedaProd, EmpCodigo, True), ".", ",")
                                 Factor = aps
                             Else
@@ -280,6 +281,7 @@ Partial Public Class EntregaMercaderiaRemision
                         'END DETALLE
 
                         If TotalCantEntregada = 0 Then
+                            RestaurarDetalle(detOriginal)
                             Mensaje("No indicó la cantidad entregada, Verifique!!")
                         Else
                             Dim tipoComp As Long
@@ -293,6 +295,7 @@ Partial Public Class EntregaMercaderiaRemision
                                 Iniciovigencia, SucursalTimbrado, PuntoExpedicion, 1, 1, _
                                 1, 1) = 0 Then
 
+                                    RestaurarDetalle(detOriginal)
                                     Mensaje("El registro no se ha grabado, vuelva a intentarlo")
                                     Exit Sub
                                 Else
@@ -444,6 +447,21 @@ Partial Public Class EntregaMercaderiaRemision
         ImpTrans.SetDataSource(Me.ImpTransferenciaAuto())
         ImpTrans.PrintOptions.PrinterName = printerName
         ImpTrans.PrintToPrinter(1, False, 0, 0)
+        ImpTrans.Close()
+        ImpTrans.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Puts back the columns that Grabar rewrites in detEntrega (costs by the rate, quantity,
+    ''' branch number to code), so a save that stops can be made again.
+    ''' </summary>
+    Private Sub RestaurarDetalle(ByVal original As System.Data.DataTable)
+        For j As Integer = 0 To original.Rows.Count - 1
+            detEntrega.Rows(j).Item("CostoPromedio") = original.Rows(j).Item("CostoPromedio")
+            detEntrega.Rows(j).Item("CostoUltimo") = original.Rows(j).Item("CostoUltimo")
+            detEntrega.Rows(j).Item("CantidadEntregada") = original.Rows(j).Item("CantidadEntregada")
+            detEntrega.Rows(j).Item("Sucursal") = original.Rows(j).Item("Sucursal")
+        Next
     End Sub
 
 End Class
