@@ -16,7 +16,7 @@ Partial Public Class EntregaMercaderiaRemision
         If TextBox3.Text.Length > 0 Then
             If Not TextBox3.Tag = 0 Then
                 Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, EmpCodigo, True)
-                If TextBox3.Text = "" Then
+                If Label20.Text = "" Then
                     Mensaje("Este comprobante no tiene un rango de numero asignado")
                     TextBox3.Tag = 0
                     TextBox3.Text = ""
@@ -226,7 +226,7 @@ Partial Public Class EntregaMercaderiaRemision
             cmdGrabar.Enabled = True
             Mensaje(sentFuncion.validacion_codigo_tabla_dependiente(Me.cmdGrabar, TextBox21, Label23, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", EmpCodigo))
             If Not TextBox21.Tag = 0 Then Label23.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox21.Text, EmpCodigo, True)
-            cmdGrabar.Enabled = True
+            cmdGrabar.Enabled = False
         End If
     End Sub
 
@@ -291,7 +291,7 @@ Partial Public Class EntregaMercaderiaRemision
                     mensaje("Codigo no existe...Verifique!!!")
                     Me.TextBox17.Focus()
                 Else
-                    Me.Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "NUMSUCURSAL", Me.TextBox17.Tag, EmpCodigo, True)
+                    Me.Label31.Text = sentFuncion.Descripcion_Tabla("DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", Me.TextBox17.Tag, EmpCodigo, True)
                 End If
             End If
         End If
