@@ -156,8 +156,10 @@ Partial Public Class ErroresDeposito
 
     Private Sub txtCantidad_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCantidad.KeyPress
         Dim tecla As Short = Asc(e.KeyChar), validos As String
-        ' '*', ',' and space pass this filter, so the text may hold characters that Val stops at.
-        validos = "0123456789*.," & Chr(8) & Chr(13) & " "
+        ' Val reads only "." as a decimal point and ignores spaces, so a typed comma becomes "."
+        ' and spaces are refused.
+        validos = "0123456789*.," & Chr(8) & Chr(13)
+        If e.KeyChar = ","c Then e.KeyChar = "."c
         If InStr(validos, e.KeyChar) = 0 Then e.Handled = True
         If InStr(validos, e.KeyChar) = 0 Then e.Handled = True
         If tecla = 13 Then txtDescripcion.Focus()
@@ -306,8 +308,8 @@ Partial Public Class ErroresDeposito
     End Sub
 
     ''' <summary>
-    ''' The whole table is sent, including rows loaded for this sale. The form closes whether or not
-    ''' the save succeeded.
+    ''' The whole table is sent, including rows loaded for this sale. The form closes only when the
+    ''' save succeeded.
     ''' </summary>
     Private Sub cmdAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAceptar.Click
         Dim nControlador As New SentControlador.SentControlador
@@ -315,6 +317,7 @@ Partial Public Class ErroresDeposito
             Principal.Mensaje("Registro guardado correctamente")
         Else
             Principal.Mensaje("Registro no guardado")
+            Exit Sub
         End If
 
         MyBase.Dispose()
