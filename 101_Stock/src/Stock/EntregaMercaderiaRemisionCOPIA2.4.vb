@@ -579,13 +579,15 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 Dim ventas As Integer = sentFuncion.ExecuteScalar("SELECT  CODCOMPROBANTE FROM TIPOCOMPROBANTE TC WHERE EXISTS (SELECT DISTINCT CODCOMPROBANTE FROM VENTAS V WHERE V.CODCOMPROBANTE = TC.CODCOMPROBANTE ) AND TC.CODCOMPROBANTE = " & CLng(TextBox3.Tag))
                 Dim transferencia As Integer = sentFuncion.ExecuteScalar("SELECT  CODCOMPROBANTE FROM TIPOCOMPROBANTE TC WHERE EXISTS (SELECT DISTINCT CODCOMPROBANTE FROM TRANFERENCIA T WHERE T.CODCOMPROBANTE = TC.CODCOMPROBANTE ) AND TC.CODCOMPROBANTE = " & CLng(TextBox3.Tag))
                 Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, EmpCodigo, True)
-                If TextBox3.Text = "" Then
+                If Label20.Text = "" Then
                     Mensaje("Este comprobante no tiene un rango de numero asignado")
                     TextBox3.Tag = 0
                     TextBox3.Text = ""
                     Label20.Text = ""
                     TextBox3.Focus()
                 End If
+                venta = 0
+                transf = 0
                 ' A match in sales takes precedence: when both queries match, only venta is set.
                 If ventas > 0 Then
                     venta = 1
