@@ -48,6 +48,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 estadoventa = sentFuncion.Validar_Tabla("ESTADO", "VENTAS", "CODVENTA", existeCompro, EmpCodigo, True)
                 If estadoventa = 1 Then
                     Mensaje("Este comprobante ya fue facturado, no se puede entregar")
+                    If dr IsNot Nothing Then dr.Close()
 
                     TextBox4.Text = ""
                     TextBox4.Focus()
@@ -57,6 +58,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 estadoventa = sentFuncion.Validar_Tabla("NUMTRANSFERENCIA", "TRANFERENCIA", "CODTRANSFERENCIA", existeCompro, EmpCodigo, True)
                 If estadoventa = 0 Then
                     Mensaje("Este comprobante uya no existe dentro de las TRANSFERENCIAS")
+                    If dr IsNot Nothing Then dr.Close()
 
                     TextBox4.Text = ""
                     TextBox4.Focus()
@@ -173,6 +175,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 estadoventa = sentFuncion.Validar_Tabla("ESTADO", "VENTAS", "CODVENTA", existeCompro, EmpCodigo, True)
                 If estadoventa = 1 Then
                     Mensaje("Este comprobante se encuentra anulado, no se puede entregar")
+                    If dr IsNot Nothing Then dr.Close()
                     TextBox4.Text = ""
                     TextBox4.Focus()
                     Exit Sub
@@ -182,6 +185,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 estadoventa = sentFuncion.Validar_Tabla("CODTRANSFERENCIA", "TRANFERENCIA", "CODTRANSFERENCIA", existeCompro, EmpCodigo, True)
                 If estadoventa = 0 Then
                     Mensaje("Este comprobante se encuentra anulado, no se puede entregar")
+                    If dr IsNot Nothing Then dr.Close()
                     TextBox4.Text = ""
                     TextBox4.Focus()
                     Exit Sub
@@ -474,6 +478,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
             TextBox33.Text = ""
             Label54.Text = ""
             TextBox33.Focus()
+            Exit Sub
         Else
             Label54.Text = sentFuncion.Descripcion_Tabla("DESCHOFER", "CHOFERES", "CODCHOFER", TextBox33.Tag, EmpCodigo, True)
 
