@@ -87,6 +87,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 Dim detAuxlicarLocal As Decimal
                 Dim detAuxlotes As Decimal
                 Dim Suc As String
+                Dim detPrevio As DataTable = detEntrega.Copy()
 
                 For i = 0 To cant
                     Dim monedaPrioridad As Long = sentFuncion.Validar_Tabla("CODMONEDA", "MONEDA", "PRIORIDAD", "1", Principal.EmpCodigo)
@@ -130,8 +131,9 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 Next
 
                 ' When the total to deliver is zero nothing is inserted. The costs, quantities and
-                ' branch codes already rewritten in detEntrega stay as they are.
+                ' branch codes already rewritten in detEntrega are put back as they were.
                 If Acumlado = 0 Then
+                    RestaurarDetalle(detPrevio)
                     Mensaje("No indicó la cantidad entregada, Verifique!!")
                 Else
                     'Puede ser contado,credito,factura contado,factura credito
@@ -150,6 +152,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
 
 
                         If ag = 0 Then
+                            RestaurarDetalle(detPrevio)
                             Mensaje("El registro no se ha grabado, vuelva a intentarlo")
                             Exit Sub
                         Else
@@ -229,6 +232,11 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
             End If
         End If
 
+    End Sub
+    Private Sub RestaurarDetalle(ByVal previo As DataTable)
+        For k As Integer = 0 To previo.Rows.Count - 1
+            detEntrega.Rows(k).ItemArray = previo.Rows(k).ItemArray
+        Next
     End Sub
     ''' <summary>
     ''' A document is sent only when the PC has electronic invoicing enabled and the voucher type's
@@ -316,10 +324,14 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                             Principal.nomImpresora = CStr(dr("impresora"))
                         End While
                     Catch
+                        Throw
                     Finally
                         dr.Close()
                     End Try
-                Catch
+                Catch ex As Exception
+                    Mensaje(ex.Message)
+                    vent.Dispose()
+                    Exit Sub
                 End Try
             End If
 
