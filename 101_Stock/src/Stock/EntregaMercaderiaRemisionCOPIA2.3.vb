@@ -361,7 +361,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 TextBox4.Focus()
 
             Case Keys.Down
-                TextBox6.Focus()
+                TextBox29.Focus()
         End Select
     End Sub
     Private Sub TextBox17_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox17.KeyDown
