@@ -126,45 +126,32 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
 
 #Region "AMakeDataSet"
     ''' <summary>
-    ''' This keeps the delivery history in DetEntregaVentas, with the same edit or append rule as
-    ''' MakeDataSet. Linea is 1-based in the edit branch.
+    ''' This appends one row of delivery history to DetEntregaVentas. CargarDetalleVenta refills a
+    ''' new table from the database, so the edit state of dgDetalle (EstadoDetalle, Linea) is
+    ''' neither used nor cleared here.
     ''' </summary>
     Private Sub MakeDataSetDetVenta()
         If myDataSet.Tables.Contains("DetEntregaVentas") = False Then
             myDataSet.Tables.Add(DetEntregaVentas)
         End If
-        If EstadoDetalle = 2 Then ' Si se edita el dato
-            DetEntregaVentas.Rows(Linea - 1)!CodEntrega = TextBox28.Text
-            ' The branch code comes from the Tag of TextBox27, and its display name comes from the
-            ' Text.
-            DetEntregaVentas.Rows(Linea - 1)!CodSucursal = TextBox27.Tag
-            DetEntregaVentas.Rows(Linea - 1)!DesSucursal = TextBox27.Text
-            DetEntregaVentas.Rows(Linea - 1)!FechaEntrega = TextBox26.Text
-            DetEntregaVentas.Rows(Linea - 1)!CantidadEntregada = TxtMoneda9.Text
-            DetEntregaVentas.Rows(Linea - 1)!NumRemision = TextBox34.Text
-            DetEntregaVentas.Rows(Linea - 1)!NumReparto = TextBox36.Text
-            ' Both values are cleared so the next call appends instead of editing the same row
-            ' again.
-            Linea = 0
-            EstadoDetalle = 0 '-> No agregar ni editar
-        Else
-            'Agrega Datos en el DataSet
-            Dim nrofilas2 As Integer
-            Dim fila2 As DataRow
-            nrofilas2 = DetEntregaVentas.Rows.Count() + 1
-            fila2 = DetEntregaVentas.NewRow()
-            ' Ent is the 1-based line number of the new row, taken from the count before it is
-            ' added.
-            fila2!Ent = nrofilas2
-            DetEntregaVentas.Rows.Add(fila2)
-            DetEntregaVentas.Rows(nrofilas2 - 1)!CodEntrega = TextBox28.Text
-            DetEntregaVentas.Rows(nrofilas2 - 1)!CodSucursal = TextBox27.Tag
-            DetEntregaVentas.Rows(nrofilas2 - 1)!DesSucursal = TextBox27.Text
-            DetEntregaVentas.Rows(nrofilas2 - 1)!FechaEntrega = TextBox26.Text
-            DetEntregaVentas.Rows(nrofilas2 - 1)!CantidadEntregada = TxtMoneda9.Text
-            DetEntregaVentas.Rows(nrofilas2 - 1)!NumRemision = TextBox34.Text
-            DetEntregaVentas.Rows(nrofilas2 - 1)!NumReparto = TextBox36.Text
-        End If
+        'Agrega Datos en el DataSet
+        Dim nrofilas2 As Integer
+        Dim fila2 As DataRow
+        nrofilas2 = DetEntregaVentas.Rows.Count() + 1
+        fila2 = DetEntregaVentas.NewRow()
+        ' Ent is the 1-based line number of the new row, taken from the count before it is
+        ' added.
+        fila2!Ent = nrofilas2
+        DetEntregaVentas.Rows.Add(fila2)
+        DetEntregaVentas.Rows(nrofilas2 - 1)!CodEntrega = TextBox28.Text
+        ' The branch code comes from the Tag of TextBox27, and its display name comes from the
+        ' Text.
+        DetEntregaVentas.Rows(nrofilas2 - 1)!CodSucursal = TextBox27.Tag
+        DetEntregaVentas.Rows(nrofilas2 - 1)!DesSucursal = TextBox27.Text
+        DetEntregaVentas.Rows(nrofilas2 - 1)!FechaEntrega = TextBox26.Text
+        DetEntregaVentas.Rows(nrofilas2 - 1)!CantidadEntregada = TxtMoneda9.Text
+        DetEntregaVentas.Rows(nrofilas2 - 1)!NumRemision = TextBox34.Text
+        DetEntregaVentas.Rows(nrofilas2 - 1)!NumReparto = TextBox36.Text
     End Sub
 #End Region
 
