@@ -315,6 +315,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
             If TextBox41.Text = "" Then
                 Exit Sub
             End If
+            If Not IsNumeric(TextBox41.Text) Then Exit Sub
 
             ' Whole amounts give a whole tax and fractional ones give two decimals. For example,
             ' 1000 / 11 = 90.909 rounds to 91, and 1000,5 / 11 rounds to 90,95. Convert.ToInt32
