@@ -561,7 +561,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                     Exit Sub
                 End If
                 Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, EmpCodigo)
-                If TextBox3.Text = "" Then
+                If Label20.Text = "" Then
                     Mensaje("Este comprobante no tiene un rango de numero asignado")
                     TextBox3.Tag = 0
                     TextBox3.Text = ""
