@@ -350,7 +350,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
         strcad = sentFuncion.validacion_codigo_tabla_dependiente(cmdGrabar, TextBox21, Label23, "CODCOMPROBANTE", "TIPOCOMPROBANTE", "DESCOMPROBANTE", "NUMTIPOCOMPRO", EmpCodigo)
         Mensaje(strcad)
         If Not TextBox21.Tag = 0 Then Label23.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox21.Text, EmpCodigo, True)
-        cmdGrabar.Enabled = 1
+        cmdGrabar.Enabled = 0
     End Sub
     Private Sub TextBox20_Validated(sender As Object, e As EventArgs)
         If TextBox20.Text = "" Or TextBox20.Text = "0" Then TextBox20.Text = "0" : Exit Sub
