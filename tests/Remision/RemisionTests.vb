@@ -204,6 +204,22 @@ Public Class RemisionTests
     End Sub
 
     ''' <summary>
+    ''' Remisión: an amount that is not a number (a space typed in the IVA amount box) is kept when the box is
+    ''' left, with no error and the IVA box as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub Remision_UnImporteQueNoEsNumeroNoDaError()
+        Using New Cultura("es-PY")
+            Using pantalla As New EntregaMercaderiaRemisionCOPIA2
+                pantalla.cmdGrabar.Enabled = True
+                Dim iva = pantalla.TextBox42.Text
+                Escribir(pantalla.TextBox41, " ")
+                Assert.Equal(iva, pantalla.TextBox42.Text)
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Stock en Falta: a product under its minimum stock, typed and added, is listed as in short supply
     ''' with its stock; taken off, it is no longer listed.
     ''' </summary>
