@@ -53,7 +53,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
 
     Public Function validaciones() As Boolean
 
-        If TextBox14.Text.Trim.Length <> 0 And TextBox15.Text.Trim.Length <> 0 Then
+        If TextBox14.Text.Trim.Length <> 0 And TextBox15.Text.Trim.Length <> 0 And TextBox15.Text <> "0" Then
             If Not (IsNumeric(TextBox14.Text) And (IsNumeric(TextBox15.Text))) Then
                 If TextBox14.Text > TextBox15.Text Then
                     Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
@@ -69,7 +69,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
             End If
         End If
 
-        If TextBox16.Text.Trim.Length <> 0 And TextBox18.Text.Trim.Length <> 0 Then
+        If TextBox16.Text.Trim.Length <> 0 And TextBox18.Text.Trim.Length <> 0 And TextBox18.Text <> "0" Then
             If Not (IsNumeric(TextBox16.Text) And (IsNumeric(TextBox18.Text))) Then
                 If TextBox16.Text > TextBox18.Text Then
                     Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
@@ -97,8 +97,8 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
             Catch ex As Exception
                 MsgBox(ex.ToString)
             End Try
+            limpiar_informe()
         End If
-        limpiar_informe()
     End Sub
 
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
