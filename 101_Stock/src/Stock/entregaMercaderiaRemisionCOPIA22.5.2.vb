@@ -385,7 +385,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
         End If
         If KeyAscii = 42 Then
 
-            MdBuscador.Buscar_Tabla_Ultimo("TIPOCOMPROBANTE", "DESCOMPROBANTE", "CODCOMPROBANTE", "NUMTIPOCOMPRO", "Comprobante", "CODCOMPROBANTE IN (SELECT DISTINCT CODCOMPROBANTE FROM VENTAS) OR CODCOMPROBANTE IN (SELECT DISTINCT CODCOMPROBANTE FROM TRANFERENCIA) AND " & Principal.EmpCodigo & " = ", "", "", "", "", "", "", "", "", "", "")
+            MdBuscador.Buscar_Tabla_Ultimo("TIPOCOMPROBANTE", "DESCOMPROBANTE", "CODCOMPROBANTE", "NUMTIPOCOMPRO", "Comprobante", "(CODCOMPROBANTE IN (SELECT DISTINCT CODCOMPROBANTE FROM VENTAS) OR CODCOMPROBANTE IN (SELECT DISTINCT CODCOMPROBANTE FROM TRANFERENCIA)) AND " & Principal.EmpCodigo & " = ", "", "", "", "", "", "", "", "", "", "")
             ' A key of 0 means the lookup closed without a pick, so the previous Tag and Text
             ' stay.
             If Not MdBuscador.Campo_clave_tablas = 0 Then
