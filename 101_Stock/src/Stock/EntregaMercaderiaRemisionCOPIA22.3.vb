@@ -49,14 +49,17 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                                 If Fecha2.FechaCadena = "" Then
                                     Mensaje("Debe Cargar la fecha")
                                     Fecha2.Focus()
+                                    Exit Sub
                                 End If
                                 If CDate(Fecha2.FechaCadena) < CDate(TextBox30.Text) Then
                                     Mensaje("La fecha termino no puede ser menro a la fecha inicio")
                                     Fecha2.Focus()
+                                    Exit Sub
                                 End If
                                 If CDate(Fecha2.FechaCadena).Month <> CDate(TextBox30.Text).Month Then
                                     Mensaje("La fecha termino no puede ser distinto al mes")
                                     Fecha2.Focus()
+                                    Exit Sub
                                 End If
                                 fechafin = Fecha2.FechaCadena
                             Else
@@ -123,9 +126,9 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                                                         "CODCOMPROBANTE",
                                                         CodigoCOMPROBANTE, principal.empcodigo, True)
 
-                                    ' A failed electronic send is only logged. The note stays
-                                    ' saved, and the flow still goes on to printing and resetting
-                                    ' the form.
+                                    ' A failed electronic send is logged and told to the user. The
+                                    ' note stays saved, and the flow still goes on to printing and
+                                    ' resetting the form.
                                     Try
                                         ' The send is attempted only when the stored voucher
                                         ' type's ELECTRONICO value is exactly "1".
@@ -138,6 +141,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                                     Catch ex As Exception
                                         log_remision.Register("+ No se pudo enviar la remision",
                                                               LogType.Successful)
+                                        Mensaje("No se pudo enviar la remision electronica: " & ex.Message)
                                     End Try
                                     ' Once the caption is no longer "&Grabar", a repeated call
                                     ' skips the insert branch, so the same note is not inserted a
@@ -269,13 +273,16 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
         End If
         Dim e As New frmMensaje
 
-        ' Only an APROBADO state blocks deletion. Any other state, including the empty string that
-        ' ISNULL gives, goes on to confirmation.
-        Select Case sentFuncion.Descripcion_Tabla("ISNULL(UPPER(ESTADOSET),'')", "DEVOLUCIONDE", "CODDEVOLUCION = " + Val(TextBox4.Tag).ToString() + " -------S", Val(TextBox1.Text), Principal.EmpCodigo, True)
+        ' Only an APROBADO state of the note's REMISIONDE row blocks deletion. Any other state,
+        ' including the Pendiente of a note without an answer, goes on to confirmation.
+        Select Case UCase(FacturacionElectronica.Configuracion.dSource.GetEstadoComprobante(Val(TextBox1.Text.Trim), FacturacionElectronica.NotaRemisionDE.getDatosTabla(False)))
             Case "APROBADO"
                 e.lblMensaje.Text =
               "La Remision que esta deseando eliminar se encuentra con estado APROBADO en la SET" +
               vbNewLine + " No se puede eliminar"
+                e.cmdNo.Visible = False
+                e.ShowDialog()
+                e.Dispose()
             Case Else
                 e.lblMensaje.Text = "¿Desea eliminar las entregas de este comprobante,se borrará todo el historial?"
                 e.ShowDialog()
