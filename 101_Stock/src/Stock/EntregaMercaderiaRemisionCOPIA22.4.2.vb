@@ -26,9 +26,9 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
 
         Dim retorno As New frmMensaje
         Dim estado_aprobado As String
-        ' A missing SET state reads as an empty string, so the note counts as not approved and the
+        ' A missing SET state reads as Pendiente, so the note counts as not approved and the
         ' delete is offered.
-        estado_aprobado = sentFuncion.Descripcion_Tabla("ISNULL(UPPER(ESTADOSET),'')", "DEVOLUCIONDE", "CODDEVOLUCION = " & Val(TextBox4.Tag) & " -------S", Val(TextBox1.Text), Principal.EmpCodigo)
+        estado_aprobado = UCase(FacturacionElectronica.Configuracion.dSource.GetEstadoComprobante(Val(TextBox1.Text.Trim), FacturacionElectronica.NotaRemisionDE.getDatosTabla(False)))
         ' A note approved by the tax authority can never be deleted from here.
         If estado_aprobado = "APROBADO" Then
             retorno.lblMensaje.Text = "La Remision que esta deseando eliminar se encuentra con estado APROBADO en la SET" + vbNewLine +
