@@ -241,6 +241,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                 If venta = 1 Then
                     estadoVen = sentFuncion.Validar_Tabla("ESTADO", "VENTAS", "CODVENTA", existeCompro, EmpCodigo, True)
                     If estadoVen = 1 Then
+                        If Me.dr IsNot Nothing Then Me.dr.Close()
                         Mensaje("Este comprobante se encuentra anulado, no se puede entregar")
                         Me.TextBox4.Text = ""
                         Me.TextBox4.Focus()
@@ -249,6 +250,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                 ElseIf transf = 1 Then
                     estadoVen = sentFuncion.Validar_Tabla("CODTRANSFERENCIA", "TRANFERENCIA", "CODTRANSFERENCIA", existeCompro, EmpCodigo, True)
                     If estadoVen = 0 Then
+                        If Me.dr IsNot Nothing Then Me.dr.Close()
                         Mensaje("Este comprobante se encuentra anulado, no se puede entregar")
                         Me.TextBox4.Text = ""
                         Me.TextBox4.Focus()
@@ -269,6 +271,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                         End While
                         dr.Close()
                     Else
+                        dr.Close()
                         lbRetorno = False
                     End If
                 ElseIf transf = 1 Then
@@ -283,6 +286,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                         End While
                         dr.Close()
                     Else
+                        dr.Close()
                         lbRetorno = False
                     End If
                 End If
