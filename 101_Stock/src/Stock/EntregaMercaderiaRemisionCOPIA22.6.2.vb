@@ -339,7 +339,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                 Dim existTransf As Integer = sentFuncion.ExecuteScalar("SELECT  CODCOMPROBANTE FROM TIPOCOMPROBANTE TC WHERE EXISTS (SELECT DISTINCT CODCOMPROBANTE FROM TRANFERENCIA T WHERE T.CODCOMPROBANTE = TC.CODCOMPROBANTE ) AND TC.CODCOMPROBANTE = " & TextBox3.Tag)
                 Me.Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", Me.TextBox3.Text, EmpCodigo)
 
-                If TextBox3.Text = "" Then
+                If Label20.Text = "" Then
                     Mensaje("Este comprobante no tiene un rango de numero asignado")
                     TextBox3.Tag = 0
                     TextBox3.Text = ""
@@ -347,6 +347,8 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                     TextBox3.Focus()
                 End If
 
+                venta = 0
+                transf = 0
                 If exist > 0 Then
                     venta = 1
                 ElseIf existTransf > 0 Then
