@@ -383,6 +383,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
 
                 Catch ex As Exception
                     log_remision.Register("+ No se pudo enviar la remision", FacturacionElectronica.LogFE.LogType.TRACE)
+                    Mensaje("No se pudo enviar la remision electronica: " & ex.Message)
                 End Try
 
                 Me.cmdGrabar.Text = ""
