@@ -439,6 +439,8 @@ Partial Public Class DevolucionFE
             TextBox15.DataBindings.Add(New System.Windows.Forms.Binding("Tag", dtsMonedaCotizacion, "Table.MONEDA1"))
             TextBox16.DataBindings.Add(New System.Windows.Forms.Binding("Tag", dtsMonedaCotizacion, "Table.MONEDA2"))
         Catch
+            TxtMoneda1.TextoSQL("")
+            TxtMoneda2.TextoSQL("")
         Finally
             ' A message is shown when either rate is missing.
             If TxtMoneda1.Text.Length = 0 Or TxtMoneda2.Text.Length = 0 Then

@@ -209,8 +209,9 @@ Partial Public Class DevolucionFE
     ''' Picks a sale price for the product from its price rows and writes it to txtPrecio. Rounds 1
     ''' to 6 test progressively looser matches, and the first matching row in row order wins. Round
     ''' 7 accepts every row in turn, so there the last row wins. Converted prices are PRECIOVENTA *
-    ''' TxtMoneda24 / TxtMoneda1, rounded to Candecimales. For example, 10 * 7000 / 1 = 70000. If
-    ''' TxtMoneda1 is 0, the Decimal division throws.
+    ''' TxtMoneda24 / TxtMoneda1, rounded to Candecimales. For example, 10 * 7000 / 1 = 70000. While
+    ''' TxtMoneda1 is empty, rows that need converting are passed over. If TxtMoneda1 is 0, the
+    ''' Decimal division throws.
     ''' </summary>
     Public Function SugerirPrecio(ByVal CodProducto As Long, ByVal CodSucursal As Long, ByVal CodPrioridad As Long) As Decimal
         Dim Indice As Integer
@@ -249,7 +250,7 @@ Partial Public Class DevolucionFE
                         ' Round 2 matches list and priority in any currency, so the price is
                         ' converted.
                         If CBool(detPrecio.Rows(Indice)("CODLISTA") = tipoLista And _
-                                    detPrecio.Rows(Indice)("CODPRIORIDAD") = CodPrioridad) Then
+                                    detPrecio.Rows(Indice)("CODPRIORIDAD") = CodPrioridad And TxtMoneda1.Text.Trim.Length > 0) Then
                             txtPrecio.TextoSQL(Math.Round(((CDec(detPrecio.Rows(Indice)("PRECIOVENTA")) * CDec(TxtMoneda24.Text)) / CDec(TxtMoneda1.Text)), Candecimales))
                             RetornarPrioridad = detPrecio.Rows(Indice)("CODPRIORIDAD")
                             prioridad = 7
@@ -266,14 +267,14 @@ Partial Public Class DevolucionFE
                     Case 4
                         ' Rounds 4 and 5 match the list in the currency held in TextBox15.Tag or
                         ' TextBox16.Tag.
-                        If CBool(detPrecio.Rows(Indice)("CODLISTA") = tipoLista And detPrecio.Rows(Indice)("CODMONEDA") = TextBox15.Tag) Then
+                        If CBool(detPrecio.Rows(Indice)("CODLISTA") = tipoLista And detPrecio.Rows(Indice)("CODMONEDA") = TextBox15.Tag And TxtMoneda1.Text.Trim.Length > 0) Then
                             txtPrecio.TextoSQL(Math.Round(((CDec(detPrecio.Rows(Indice)("PRECIOVENTA")) * CDec(TxtMoneda24.Text)) / CDec(TxtMoneda1.Text)), Candecimales))
                             RetornarPrioridad = detPrecio.Rows(Indice)("CODPRIORIDAD")
                             prioridad = 7
                             Exit For
                         End If
                     Case 5
-                        If CBool(detPrecio.Rows(Indice)("CODLISTA") = tipoLista And detPrecio.Rows(Indice)("CODMONEDA") = TextBox16.Tag) Then
+                        If CBool(detPrecio.Rows(Indice)("CODLISTA") = tipoLista And detPrecio.Rows(Indice)("CODMONEDA") = TextBox16.Tag And TxtMoneda1.Text.Trim.Length > 0) Then
                             txtPrecio.TextoSQL(Math.Round(((CDec(detPrecio.Rows(Indice)("PRECIOVENTA")) * CDec(TxtMoneda24.Text)) / CDec(TxtMoneda1.Text)), Candecimales))
                             RetornarPrioridad = detPrecio.Rows(Indice)("CODPRIORIDAD")
                             prioridad = 7
@@ -281,16 +282,18 @@ Partial Public Class DevolucionFE
                         End If
                     Case 6
                         ' Round 6 matches the list alone.
-                        If detPrecio.Rows(Indice)("CODLISTA") = tipoLista Then
+                        If detPrecio.Rows(Indice)("CODLISTA") = tipoLista And TxtMoneda1.Text.Trim.Length > 0 Then
                             txtPrecio.TextoSQL(Math.Round(((CDec(detPrecio.Rows(Indice)("PRECIOVENTA")) * CDec(TxtMoneda24.Text)) / CDec(TxtMoneda1.Text)), Candecimales))
                             RetornarPrioridad = detPrecio.Rows(Indice)("CODPRIORIDAD")
                             prioridad = 7
                             Exit For
                         End If
-                    ' Round 7 takes any row. With no Exit For, every row overwrites the price.
+                    ' Round 7 takes any row (given a rate). With no Exit For, every row overwrites the price.
                     Case Else
-                        txtPrecio.TextoSQL(Math.Round(((CDec(detPrecio.Rows(Indice)("PRECIOVENTA")) * CDec(TxtMoneda24.Text)) / CDec(TxtMoneda1.Text)), Candecimales))
-                        RetornarPrioridad = detPrecio.Rows(Indice)("CODPRIORIDAD")
+                        If TxtMoneda1.Text.Trim.Length > 0 Then
+                            txtPrecio.TextoSQL(Math.Round(((CDec(detPrecio.Rows(Indice)("PRECIOVENTA")) * CDec(TxtMoneda24.Text)) / CDec(TxtMoneda1.Text)), Candecimales))
+                            RetornarPrioridad = detPrecio.Rows(Indice)("CODPRIORIDAD")
+                        End If
                 End Select
             Next Indice
             prioridad = prioridad + 1
