@@ -493,7 +493,7 @@ Partial Public Class Medida
     End Sub
 
     Private Sub TextBox1_Validated(sender As Object, e As EventArgs) Handles TextBox1.Validated
-        Dim resultado As String = funcion.crear_validated_codigo(Me.cmdGrabar, Me.TextBox1, Me.TextBox2, "CODPAIS", "PAIS", "NUMPAIS", EmpCodigo)
+        Dim resultado As String = funcion.crear_validated_codigo(Me.cmdGrabar, Me.TextBox1, Me.TextBox2, "NUMTALLE", "TALLE", "NUMTALLE", EmpCodigo)
         Mensaje(resultado)
     End Sub
 
