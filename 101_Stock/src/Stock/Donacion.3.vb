@@ -458,7 +458,7 @@ Total:  'LLamada al procedimiento de Calculo de Totales
         For k As Long = 1 To can
             suma = suma + detAjustes.Rows(k - 1).Item("monto")
             If EstadoDetalle = 0 Then
-                If suma + Val(TxtMoneda3.Text) > CantT Then
+                If suma + If(IsNumeric(TxtMoneda3.Text), CDec(TxtMoneda3.Text), 0) > CantT Then
                     ss = "Monto superior al Total de Donación"
                     Mensaje(ss, WinPopup1)
                     txtNumSucursal.Focus()
