@@ -277,7 +277,10 @@ Partial Public Class Ingresos
             TxtMoneda1.TextoSQL(TxtMoneda1.Text)
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
         Catch
-
+            Me.TxtMoneda1.DataBindings.Clear()
+            Me.TxtMoneda2.DataBindings.Clear()
+            TxtMoneda1.TextoSQL("")
+            TxtMoneda2.TextoSQL("")
         Finally
             ' Any error is swallowed above. An empty buy rate is the only sign the user gets.
             If TxtMoneda1.Text.Length = 0 Then
