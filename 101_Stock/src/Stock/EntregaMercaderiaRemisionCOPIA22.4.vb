@@ -512,7 +512,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
     Private Sub TextBox6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox6.KeyDown
         Select Case e.KeyCode
             Case Keys.Up : TextBox4.Focus()
-            Case Keys.Down : TextBox6.Focus()
+            Case Keys.Down : TextBox29.Focus()
         End Select
     End Sub
 
