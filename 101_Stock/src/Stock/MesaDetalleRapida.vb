@@ -94,6 +94,7 @@ Partial Public Class MesaDetalleRapida
 
         Catch ex As Exception
             FlatComboBox1.DataSource = Nothing
+            MsgBox(ex.Message, MsgBoxStyle.Information, "Gestión rápida de Mesas")
         End Try
     End Sub
 
