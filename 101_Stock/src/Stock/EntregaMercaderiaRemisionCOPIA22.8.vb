@@ -195,7 +195,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                     Return False
                 End If
             Else
-                If Val(TextBox14.Text) > Val(TextBox15.Text) Then
+                If Val(TextBox14.Text) > Val(TextBox15.Text) And TextBox15.Text <> "0" Then
                     Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                     TextBox14.Focus()
                     Return False
@@ -211,7 +211,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                     Return False
                 End If
             Else
-                If Val(TextBox16.Text) > Val(TextBox18.Text) Then
+                If Val(TextBox16.Text) > Val(TextBox18.Text) And TextBox18.Text <> "0" Then
                     Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                     TextBox16.Focus()
                     Return False
