@@ -344,7 +344,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
             Case Keys.Up
                 TextBox3.Focus()
             Case Keys.Down
-                TextBox30.Focus()
+                TextBox5.Focus()
         End Select
     End Sub
     Private Sub TextBox5_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox5.KeyDown

@@ -499,7 +499,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
     Private Sub TextBox4_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox4.KeyDown
         Select Case e.KeyCode
             Case Keys.Up : TextBox3.Focus()
-            Case Keys.Down : TextBox30.Focus()
+            Case Keys.Down : TextBox5.Focus()
         End Select
     End Sub
 
