@@ -362,11 +362,11 @@ Partial Public Class DevolucionTORVELIX
 
         ' Val of an empty or non-numeric number gives 0, so a collection that was not saved
         ' reports False.
-        If Val(frm.TextBox1.Text) > 0 Then
-            frm.Dispose()
+        Dim aplicado As Boolean = Val(frm.TextBox1.Text) > 0
+        frm.Dispose()
+        If aplicado Then
             Return True
         Else
-            frm.Dispose()
             Return False
         End If
 
@@ -440,11 +440,11 @@ Partial Public Class DevolucionTORVELIX
         frm.cargaFacturasAplicadas()
         frm.Grabar()
 
-        If Val(frm.TextBox1.Text) > 0 Then
-            frm.Dispose()
+        Dim aplicado As Boolean = Val(frm.TextBox1.Text) > 0
+        frm.Dispose()
+        If aplicado Then
             Return True
         Else
-            frm.Dispose()
             Return False
         End If
 
@@ -516,11 +516,11 @@ Partial Public Class DevolucionTORVELIX
         frm.cargaFacturasAplicadas()
         frm.Grabar()
 
-        If Val(frm.TextBox1.Text) > 0 Then
-            frm.Dispose()
+        Dim aplicado As Boolean = Val(frm.TextBox1.Text) > 0
+        frm.Dispose()
+        If aplicado Then
             Return True
         Else
-            frm.Dispose()
             Return False
         End If
 

@@ -323,8 +323,6 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                         While dr.Read()
                             Principal.nomImpresora = CStr(dr("impresora"))
                         End While
-                    Catch
-                        Throw
                     Finally
                         dr.Close()
                     End Try

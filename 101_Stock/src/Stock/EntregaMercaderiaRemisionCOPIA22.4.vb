@@ -122,8 +122,6 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
                     StockNegativo = dr2.Item("StockNegativo")
 
                 End While
-            Catch
-                Throw
             Finally
                 dr2.Close()
             End Try

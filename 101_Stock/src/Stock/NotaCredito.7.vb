@@ -308,11 +308,11 @@ Partial Public Class NotaCredito
         frm.ShowDialog()
         ' Success is read from frm.TextBox1 after the dialog closes. Empty or non-numeric text
         ' gives Val 0 and counts as failure.
-        If Val(frm.TextBox1.Text) > 0 Then
-            frm.Dispose()
+        Dim aplicado As Boolean = Val(frm.TextBox1.Text) > 0
+        frm.Dispose()
+        If aplicado Then
             Return True
         Else
-            frm.Dispose()
             Return False
         End If
     End Function
