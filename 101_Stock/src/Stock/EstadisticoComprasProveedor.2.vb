@@ -139,9 +139,6 @@ Partial Class EstadisticoComprasProveedor
         If KeyAscii = 13 Then
             TextBox11.Focus()
         End If
-        If KeyAscii = 42 Then
-            Mensaje(Fecha2.Mensaje, Nothing)
-        End If
     End Sub
     ''' <summary>
     ''' Up and Down walk one closed ring: TextBox9, 10, 3, 4, 5, 6, 7, 8, 13, 14, 15, 16, 17, 18, 1,
