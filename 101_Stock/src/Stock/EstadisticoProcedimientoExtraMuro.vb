@@ -624,10 +624,10 @@ Partial Public Class EstadisticoProcedimientoExtraMuro
                 Return False
             End If
         End If
-        If (Me.TextBox6.Text.Length <> 0 And Me.TextBox4.Text.Length <> 0) Then
-            If Me.TextBox4.Text < Me.TextBox5.Text Then
+        If (Me.TextBox6.Text.Length <> 0 And Me.TextBox5.Text.Length <> 0) Then
+            If Me.TextBox5.Text < Me.TextBox6.Text Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....", Nothing)
-                Me.TextBox4.Focus()
+                Me.TextBox6.Focus()
                 Return False
             End If
         End If
