@@ -14,8 +14,9 @@ Partial Public Class EstadisticoVentasProveedor
     ''' <summary>
     ''' Checks each pair of from/to bounds and stops at the first bad pair, moving focus there. A
     ''' range with only one bound set is never checked. Codes are compared as text, not as numbers,
-    ''' the same way the quoted bounds in ArmarCondicion compare them. For example, "10" sorts
-    ''' before "9", so from 9 to 10 is rejected.
+    ''' the same way the quoted bounds in ArmarCondicion compare them, except barcodes in numeric
+    ''' mode, which are compared as numbers. For example, "10" sorts before "9", so from 9 to 10 is
+    ''' rejected unless numeric mode is ticked.
     ''' </summary>
     Function Validaciones() As Boolean
         ' Branch is checked first. Unlike the other pairs, a failure here moves focus to the from
@@ -70,7 +71,12 @@ Partial Public Class EstadisticoVentasProveedor
             End If
         End If
         If (TextBox1.Text.Length <> 0 And TextBox2.Text.Length <> 0) Then
-            If ((TextBox2.Text < TextBox1.Text)) Then
+            Dim desdeNum, hastaNum As Decimal
+            Dim hastaMenor As Boolean = TextBox2.Text < TextBox1.Text
+            If chkNumerico.Checked AndAlso Decimal.TryParse(TextBox1.Text.Trim(), desdeNum) AndAlso Decimal.TryParse(TextBox2.Text.Trim(), hastaNum) Then
+                hastaMenor = hastaNum < desdeNum
+            End If
+            If (hastaMenor) Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
                 TextBox2.Focus()
                 Return False
@@ -100,6 +106,13 @@ Partial Public Class EstadisticoVentasProveedor
                 Return False
             End If
         End If
+        If (TextBox20.Text.Trim().Length <> 0 And TextBox21.Text.Trim().Length <> 0) Then
+            If ((TextBox21.Text.Trim() < TextBox20.Text.Trim())) Then
+                Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
+                TextBox21.Focus()
+                Return False
+            End If
+        End If
         Return True
     End Function
     ''' <summary>
@@ -121,8 +134,10 @@ Partial Public Class EstadisticoVentasProveedor
         ' compared as NUMERIC(30,0), so 9 sorts before 10; without it the comparison is text
         ' order.
         If chkNumerico.Checked Then
-            condicion &= " AND ISNUMERIC(P.CODIGOBARRA) <> 0 "
-            campo = "CAST(P.CODIGOBARRA AS NUMERIC(30,0))"
+            Dim codigo = "LTRIM(RTRIM(P.CODIGOBARRA))"
+            Dim esNumero = codigo & " <> '' AND " & codigo & " NOT LIKE '%[^0-9]%' AND LEN(" & codigo & ") <= 30"
+            condicion &= " AND " & esNumero & " "
+            campo = "CAST(CASE WHEN " & esNumero & " THEN " & codigo & " END AS NUMERIC(30,0))"
         End If
 
         ' Supplier and barcode bounds are trimmed before use. The other bounds are used exactly as
