@@ -12,7 +12,7 @@ Partial Public Class EstadisticoVentasPorClientes
         ' Repaints so the gradient shows the new colour at once.
         Me.Refresh()
         ' Color.Name is the text that _Closing writes to the settings file and that
-        ' Configuraciones turns back into a colour with Color.FromName. Both sides must keep using
+        ' Configuraciones turns back into a colour with Funcion.AColor. Both sides must keep using
         ' this name form.
         Color1 = TopLeftColor.Color.Name.ToString()
         Color2 = BottomRightColor.Color.Name.ToString()
@@ -79,12 +79,12 @@ Partial Public Class EstadisticoVentasPorClientes
 
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
 
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
 
-                    BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
 
                 End If
             End If
@@ -337,7 +337,7 @@ Partial Public Class EstadisticoVentasPorClientes
         Catch ex As Exception
             Dim ex1 As Exception = ex
         Finally
-            If TxtMoneda1.Text = 0 Or TxtMoneda1.Text = "" Then
+            If TxtMoneda1.Text = "" OrElse TxtMoneda1.Text = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & Fecha2.FechaCadena & " , por favor ingrese una", Nothing)
             End If
         End Try
