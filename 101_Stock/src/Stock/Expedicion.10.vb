@@ -8,13 +8,13 @@ Partial Public Class Expedicion
         ' being shown keeps its stored quantity.
         If cmdGrabar.Enabled Then
             If cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod." Then
-                If Val(TxtMoneda5.Text) > 0 Then
+                If Val(TxtMoneda5.Text) > 0 AndAlso IsNumeric(TxtMoneda5.Text) Then
                     '\\CALCULAR TOTAL
                     If TxtMoneda3.Text.Length = 0 Then TxtMoneda3.Text = 0
                     If TxtMoneda4.Text.Length = 0 Then TxtMoneda4.Text = 0
                     Dim CantidadBase As Decimal = TxtMoneda3.Text
-                    ' Val only reads leading digits, so passing the check above does not guarantee
-                    ' this conversion succeeds.
+                    ' Val only reads leading digits, so the check above also requires the whole
+                    ' text to be numeric before this conversion.
                     Dim TotalCombustible As Decimal = TxtMoneda5.Text
                     Dim PrecioCombustible As Decimal = TxtMoneda4.Text
                     ' A zero price would make Decimal.Divide throw, so the quantity field is left
