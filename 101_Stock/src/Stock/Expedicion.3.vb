@@ -85,10 +85,10 @@ Partial Public Class Expedicion
                 ' Keys are prefixed with the form's Name, so one file can hold colours for several
                 ' forms, e.g. "ExpedicionColor1".
                 If Atributos.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = Color.FromName(Atributos.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(Atributos.GetNamedItem("value").Value.ToString)
                 End If
                 If Atributos.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = Color.FromName(Atributos.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(Atributos.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
