@@ -246,7 +246,7 @@ Partial Public Class Expedicion
 
                     Dim ImporteDescuento, Precio1, Cantidad, Total As Decimal
                     ImporteDescuento = funcion.TraeImporte("IMPORTEDESCUENTO", "DESCUENTOCLIENTEPRODUCTO", "CODCLIENTE", TextBox2.Tag, EmpCodigo & " AND CODPRODUCTO = " & TextBox9.Tag & " ")
-                    Precio1 = TxtMoneda4.Text
+                    Precio1 = CDec(TxtMoneda4.Text) - ImporteDescuento
                     TxtMoneda4.TextoSQL(Precio1)
 
                     If cmdGrabar.Enabled = True And TxtMoneda3.Text <> "" Then
