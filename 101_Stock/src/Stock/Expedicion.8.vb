@@ -78,8 +78,10 @@ Partial Public Class Expedicion
                         frmPass = New AccesoAdministrador()
                         frmPass.ShowDialog()
                         If frmPass.NivelDevuelto = 1 Then
+                            frmPass.Dispose()
                             Mensaje("Descuento concedido", WinPopup1)
                         Else
+                            frmPass.Dispose()
                             Mensaje("Descuento cancelado", WinPopup1)
                             limpiarDetalle()
                             TextBox9.Focus()
