@@ -15,8 +15,8 @@ Partial Public Class ExtraMuro
             Mensaje("No existe Número de planilla " & Textbox4.Text & " para imprimir !!!", WinPopup1)
             ' On a missing sheet, the search button is re-enabled and focused so the user can look
             ' the sheet up before trying to print again.
-            cmdBuscar.Focus()
             cmdBuscar.Enabled = True
+            cmdBuscar.Focus()
             Exit Sub
         End If
 
@@ -365,7 +365,7 @@ Partial Public Class ExtraMuro
         If KeyAscii = 42 Then
             ' The search title and filter are specific to this field; the other searches pass only
             ' " CODEMPRESA = " as the filter.
-            MdBuscador.Buscar_Tabla("PROCEDIMIENTOEXTRAMURO", "DESPROCEDIMIENTOEXTRAMURO", "CODPROCEDIMIENTOEXTRAMURO", "NUMPROCEDIMIENTOEXTRAMURO", "Cirugías de Cataratas", "PROCEDIMIENTOEXTRAMUROCONDICION = 1 OR PROCEDIMIENTOEXTRAMUROCONDICION = 0 AND CODEMPRESA = ", "", "", "", "", "", "", "", "", "", "", "")
+            MdBuscador.Buscar_Tabla("PROCEDIMIENTOEXTRAMURO", "DESPROCEDIMIENTOEXTRAMURO", "CODPROCEDIMIENTOEXTRAMURO", "NUMPROCEDIMIENTOEXTRAMURO", "Cirugías de Cataratas", "(PROCEDIMIENTOEXTRAMUROCONDICION = 1 OR PROCEDIMIENTOEXTRAMUROCONDICION = 0) AND CODEMPRESA = ", "", "", "", "", "", "", "", "", "", "", "")
 
             If MdBuscador.Campo_clave_tablas <> "0" Then
                 TextBox11.Tag = MdBuscador.Campo_clave_tablas
@@ -419,7 +419,7 @@ Partial Public Class ExtraMuro
     Private Sub TextBox20_Validated(sender As Object, e As EventArgs) Handles TextBox20.Validated
         Dim CadenaNombre As String
 
-        TextBox20.Text.ToUpper()
+        TextBox20.Text = TextBox20.Text.ToUpper()
         Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdGrabar, TextBox20, Label32, "CODDIAGNOSTICO", "DIAGNOSTICOPACIENTE", "DESDIAGNOSTICO", "CODIGO", EmpCodigo), Nothing)
         TextBox20.Tag = sentFuncion.Validar_Tabla("CODDIAGNOSTICO", "DIAGNOSTICOPACIENTE", "CODIGO", TextBox20.Text, EmpCodigo)
         CadenaNombre = sentFuncion.Descripcion_Tabla("DESDIAGNOSTICO", "DIAGNOSTICOPACIENTE", "CODIGO", TextBox20.Text, EmpCodigo)
@@ -440,7 +440,7 @@ Partial Public Class ExtraMuro
     Private Sub TextBox21_Validated(sender As Object, e As EventArgs) Handles TextBox21.Validated
         Dim CadenaNombre As String
 
-        TextBox21.Text.ToUpper()
+        TextBox21.Text = TextBox21.Text.ToUpper()
 
         Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdGrabar, TextBox21, Label33, "CODDIAGNOSTICO", "DIAGNOSTICOPACIENTE", "DESDIAGNOSTICO", "CODIGO", EmpCodigo), Nothing)
         TextBox21.Tag = sentFuncion.Validar_Tabla("CODDIAGNOSTICO", "DIAGNOSTICOPACIENTE", "CODIGO", TextBox21.Text, EmpCodigo)
@@ -527,7 +527,7 @@ Partial Public Class ExtraMuro
     Private Sub TextBox22_Validated(sender As Object, e As EventArgs) Handles TextBox22.Validated
         Dim CadenaNombre As String
 
-        TextBox33.Text.ToUpper()
+        TextBox22.Text = TextBox22.Text.ToUpper()
 
         Mensaje(funcion.validacion_codigo_tabla_dependiente(cmdGrabar, TextBox22, Label34, "CODDIAGNOSTICO", "DIAGNOSTICOPACIENTE", "DESDIAGNOSTICO", "CODIGO", EmpCodigo), Nothing)
         TextBox22.Tag = sentFuncion.Validar_Tabla("CODDIAGNOSTICO", "DIAGNOSTICOPACIENTE", "CODIGO", TextBox22.Text, EmpCodigo)
