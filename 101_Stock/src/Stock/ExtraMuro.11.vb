@@ -26,9 +26,9 @@ Partial Public Class ExtraMuro
                 TextBox23.Focus()
             Else
 
-                If TextBox23.Text = "S" Then
+                If TextBox23.Text.Trim.ToUpper = "S" Then
                     Label40.Text = "SI"
-                ElseIf TextBox23.Text = "N" Then
+                ElseIf TextBox23.Text.Trim.ToUpper = "N" Then
                     Label40.Text = "NO"
                 End If
 
@@ -113,9 +113,9 @@ Partial Public Class ExtraMuro
                 TextBox34.Focus()
             Else
 
-                If TextBox34.Text = "H" Then
+                If TextBox34.Text.Trim.ToUpper = "H" Then
                     Label55.Text = "HIPERTENSION"
-                ElseIf TextBox34.Text = "N" Then
+                ElseIf TextBox34.Text.Trim.ToUpper = "N" Then
                     Label55.Text = "NO"
                 End If
 
@@ -355,6 +355,8 @@ Partial Public Class ExtraMuro
                 TextBox14.Focus()
 
             Case Keys.Down
+                TextBox38.Focus()
+
         End Select
     End Sub
 
@@ -434,7 +436,7 @@ Partial Public Class ExtraMuro
                              "CODPROCEDIMIENTOEXTRAMURO",
                              "NUMPROCEDIMIENTOEXTRAMURO",
                              " Otras Cirugias ",
-                             "PROCEDIMIENTOEXTRAMUROCONDICION = 3 OR PROCEDIMIENTOEXTRAMUROCONDICION = 0 AND CODEMPRESA = ",
+                             "(PROCEDIMIENTOEXTRAMUROCONDICION = 3 OR PROCEDIMIENTOEXTRAMUROCONDICION = 0) AND CODEMPRESA = ",
                              "", "", "", "", "", "", "", "", "", "", "")
             ' The fields are overwritten only when the lookup returns a key other than "0".
             If MdBuscador.Campo_clave_tablas <> "0" Then
@@ -460,9 +462,9 @@ Partial Public Class ExtraMuro
                 TextBox40.Focus()
             Else
 
-                If TextBox40.Text = "S" Then
+                If TextBox40.Text.Trim.ToUpper = "S" Then
                     Label64.Text = "SI"
-                ElseIf TextBox40.Text = "N" Then
+                ElseIf TextBox40.Text.Trim.ToUpper = "N" Then
                     Label64.Text = "NO"
                 End If
                 TextBox41.Focus()
@@ -554,10 +556,10 @@ Partial Public Class ExtraMuro
             Else
 
                 ' Only R jumps ahead to TextBox19. N leaves focus to the normal tab order.
-                If TextBox38.Text = "R" Then
+                If TextBox38.Text.Trim.ToUpper = "R" Then
                     Label57.Text = "REFRACCION"
                     TextBox19.Focus()
-                ElseIf TextBox38.Text = "N" Then
+                ElseIf TextBox38.Text.Trim.ToUpper = "N" Then
                     Label57.Text = "NO"
                 Else
                 End If
@@ -659,7 +661,7 @@ Partial Public Class ExtraMuro
                              "CODPROCEDIMIENTOEXTRAMURO",
                              "NUMPROCEDIMIENTOEXTRAMURO",
                              "Cirugía de Retina",
-                             "PROCEDIMIENTOEXTRAMUROCONDICION = 0 OR PROCEDIMIENTOEXTRAMUROCONDICION = 2 AND CODEMPRESA = ",
+                             "(PROCEDIMIENTOEXTRAMUROCONDICION = 0 OR PROCEDIMIENTOEXTRAMUROCONDICION = 2) AND CODEMPRESA = ",
                              "", "", "", "", "", "", "", "", "", "", "")
             If MdBuscador.Campo_clave_tablas <> "0" Then
                 TextBox42.Tag = MdBuscador.Campo_clave_tablas
