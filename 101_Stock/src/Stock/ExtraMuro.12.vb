@@ -55,14 +55,15 @@ Partial Public Class ExtraMuro
 
     ''' <summary>
     ''' Tag takes the key from Validar_Tabla on number and company alone, with no condition filter.
-    ''' Label41 changes only when that key is above 0, so an unknown code leaves the previous
-    ''' description showing.
+    ''' Label41 shows the description when that key is above 0 and is cleared for an unknown
+    ''' code.
     ''' </summary>
     Private Sub TextBox25_Validated(sender As Object, e As EventArgs) Handles TextBox25.Validated
         TextBox25.Tag = sentFuncion.Validar_Tabla("CODPROCEDIMIENTOEXTRAMURO", "PROCEDIMIENTOEXTRAMURO", "NUMPROCEDIMIENTOEXTRAMURO", TextBox25.Text, EmpCodigo)
         If TextBox25.Tag > 0 Then
             Me.Label41.Text = sentFuncion.Descripcion_Tabla("DESPROCEDIMIENTOEXTRAMURO", "PROCEDIMIENTOEXTRAMURO", "NUMPROCEDIMIENTOEXTRAMURO", TextBox25.Text, EmpCodigo)
-
+        Else
+            Me.Label41.Text = ""
         End If
     End Sub
 
@@ -75,7 +76,7 @@ Partial Public Class ExtraMuro
             Dim VariablePrueba As String = Me.TextBox37.Text.ToUpper
             If Me.TextBox37.Text.Trim.ToUpper <> "C" Then
                 Mensaje("Favor, Ingrese C=CLINICAS", Me.WinPopup1)
-                Me.TextBox44.Focus()
+                Me.TextBox37.Focus()
 
             Else
                 ' "C" here together with "E" in TextBox44 is refused, because a patient enters
