@@ -139,7 +139,7 @@ Partial Public Class ExtraMuro
         TextBox6.DataBindings.Add(New Binding("Text", dtDescripcion, "BARRIO"))
         TextBox2.DataBindings.Add(New Binding("Tag", dtDescripcion, "CODCIUDAD"))
         TextBox2.DataBindings.Add(New Binding("Text", dtDescripcion, "NUMCIUDAD"))
-        Label7.DataBindings.Add(New Binding("Text", dtDescripcion, "DESDEPARTAMENTO"))
+        Label7.DataBindings.Add(New Binding("Text", dtDescripcion, "DESCIUDAD"))
         LimpiarDatabinds()
         CargarDetalle()
     End Sub
