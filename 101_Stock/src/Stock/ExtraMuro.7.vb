@@ -133,12 +133,14 @@ Partial Public Class ExtraMuro
         Label71.Text = detAjustes.Rows(Linea)("DESPROCEDIMIENTOEXTRAMURO2")
 
         ' "S" goes to TextBox32 and any other value goes to TextBox33. The box that is not written
-        ' keeps whatever it held before.
+        ' is cleared.
         Dim xInterno = detAjustes.Rows(Linea)("INGRESO")
         If xInterno = "S" Then
             TextBox32.Text = xInterno
+            TextBox33.Text = ""
         Else
             TextBox33.Text = xInterno
+            TextBox32.Text = ""
         End If
 
         ' "C" fills TextBox37 and "E" fills TextBox44, and each value clears the other box. Any
