@@ -283,16 +283,16 @@ Partial Public Class FacturasPendientesSinChequeConfeccionado
         If Me.TextBox9.Text.Trim.Length <> 0 And Me.TextBox10.Text.Trim.Length <> 0 Then
             ' Compares as numbers when both texts are numeric. As text, "9" sorts after "12", so
             ' From 9 and To 12 would be rejected. Val compares 9 < 12 and lets it through.
-            If IsNumeric(Me.Label8.Text) And IsNumeric(Me.Label12.Text) Then
-                If Val(Me.Label8.Text) > Val(Me.Label12.Text) Then
+            If IsNumeric(Me.TextBox9.Text) And IsNumeric(Me.TextBox10.Text) Then
+                If Val(Me.TextBox9.Text) > Val(Me.TextBox10.Text) Then
                     Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
-                    Me.Label12.Focus()
+                    Me.TextBox10.Focus()
                     Return False
                 End If
             Else
-                If Me.Label8.Text > Me.Label12.Text Then
+                If Me.TextBox9.Text.Trim > Me.TextBox10.Text.Trim Then
                     Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
-                    Me.Label12.Focus()
+                    Me.TextBox10.Focus()
                     Return False
                 End If
             End If
@@ -399,7 +399,7 @@ Partial Public Class FacturasPendientesSinChequeConfeccionado
 
     ''' <summary>
     ''' Tag receives the CODPROVEEDOR key for the typed NUMPROVEEDOR. Label8 receives the supplier
-    ''' name that the range check compares.
+    ''' name shown beside the code.
     ''' </summary>
     Private Sub TextBox9_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox9.Validated
         Mensaje(funcion.descripcion_rango(TextBox9, Label8, "NUMPROVEEDOR", "PROVEEDOR", "RTRIM(APELLIDO)+', '+RTRIM(NOMBRE)", EmpCodigo))
