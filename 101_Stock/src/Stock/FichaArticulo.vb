@@ -32,7 +32,7 @@ Partial Public Class FichaArticulo
     ''' <summary>
     ''' Refresh comes first so the gradient redraws with the new picker colors at once. The names
     ''' kept here are what Linea_Closing writes to ElriVo.xml, and Configuraciones turns them back
-    ''' into colors with Color.FromName.
+    ''' into colors with Funcion.AColor.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
@@ -96,14 +96,12 @@ Partial Public Class FichaArticulo
                 If nod.Attributes.GetNamedItem("key").Value = "MovimientoComprasColor1" Then
                     Dim argb As String
                     argb = nod.Attributes.GetNamedItem("value").Value.ToString
-                    ' Color.FromName does not throw on an unknown name. It returns a color whose
-                    ' components are all zero.
-                    TopLeftColor.Color = Color.FromName(argb)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(argb)
                 End If
                 If nod.Attributes.GetNamedItem("key").Value = "MovimientoComprasColor2" Then
                     Dim argb As String
                     argb = nod.Attributes.GetNamedItem("value").Value.ToString
-                    BottomRightColor.Color = Color.FromName(argb)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(argb)
                 End If
 
             End If
