@@ -733,6 +733,14 @@ Partial Public Class FichaArticuloN
             End If
         End If
 
+        If TextBox11.Text.Trim.Length <> 0 And TextBox12.Text.Trim.Length <> 0 Then
+            If TextBox11.Text > TextBox12.Text Then
+                Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
+                TextBox12.Focus()
+                Return False
+            End If
+        End If
+
         ' Checked only when both dates are present. Equal dates pass, since only a negative
         ' Compare fails.
         If Fecha1.FechaCadena <> "" And Fecha2.FechaCadena <> "" Then
