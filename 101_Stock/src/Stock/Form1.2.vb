@@ -30,6 +30,16 @@ Partial Public Class Form1
         escucha.Start()
     End Sub
 
+    Private Delegate Sub AgregarItemDelegate(ByVal texto As String)
+
+    Private Sub AgregarItem(ByVal texto As String)
+        If ListBox1.InvokeRequired Then
+            ListBox1.Invoke(New AgregarItemDelegate(AddressOf AgregarItem), New Object() {texto})
+        Else
+            ListBox1.Items.Add(texto)
+        End If
+    End Sub
+
    
     Public Sub escuchar()
         Dim bytes(1024) As Byte
@@ -50,19 +60,22 @@ Partial Public Class Form1
                 data = Nothing
                 'Establece los bytes de acuerdo a la cantidad ejecutada
                 bytes = New Byte(1024) {}
-                Dim numByte As Integer = connection.Receive(bytes)
-                'Obtiene la cadena de entrada
-                data = Encoding.ASCII.GetString(bytes, 0, numByte)
-                'Cierra el socket
-                connection.Shutdown(SocketShutdown.Both)
-                connection.Close()
+                Try
+                    Dim numByte As Integer = connection.Receive(bytes)
+                    'Obtiene la cadena de entrada
+                    data = Encoding.ASCII.GetString(bytes, 0, numByte)
+                    'Cierra el socket
+                    connection.Shutdown(SocketShutdown.Both)
+                Finally
+                    connection.Close()
+                End Try
                 Dim valor As String = "Ticket " + Microsoft.VisualBasic.Left(data, 3) + " enviado a la impresora..."
-                ListBox1.Items.Add(valor)
+                AgregarItem(valor)
 
                 evento.Print()
             Catch Ex As Exception
                 data = Ex.Message().ToString
-                ListBox1.Items.Add(data)
+                AgregarItem(data)
             End Try
         End While
     End Sub
@@ -79,10 +92,13 @@ Partial Public Class Form1
 
         Dim partes As Array = Split(data, "|", , CompareMethod.Text)
 
-        e.Graphics.DrawString(partes(0), New Font("Arial", 28, FontStyle.Bold), Brushes.Black, 87, 52)
-        e.Graphics.DrawString(partes(2), New Font("Arial", 9, FontStyle.Bold), Brushes.Black, 35, 110)
-        e.Graphics.DrawString(partes(3), New Font("Arial", 9, FontStyle.Bold), Brushes.Black, 35, 125)
-        e.Graphics.DrawString(partes(4), New Font("Arial", 9, FontStyle.Bold), Brushes.Black, 35, 140)
+        Dim fuenteGrande As New Font("Arial", 28, FontStyle.Bold)
+        Dim fuenteChica As New Font("Arial", 9, FontStyle.Bold)
+        Dim fuenteMedia As New Font("Arial", 10, FontStyle.Bold)
+        e.Graphics.DrawString(partes(0), fuenteGrande, Brushes.Black, 87, 52)
+        e.Graphics.DrawString(partes(2), fuenteChica, Brushes.Black, 35, 110)
+        e.Graphics.DrawString(partes(3), fuenteChica, Brushes.Black, 35, 125)
+        e.Graphics.DrawString(partes(4), fuenteChica, Brushes.Black, 35, 140)
         If partes(5) = "no" Then
             Dim mes As Array = Split("Nada|Enero|Febrero|Marzo|Abril|Mayo|Junio|Julio|Agosto|Setiembre|Octubre|Noviembre|Diciembre|", "|", , CompareMethod.Text)
             Dim dia As String = Now.Day.ToString
@@ -90,14 +106,18 @@ Partial Public Class Form1
             Dim mess As String = Now.Month.ToString
             Dim anho As String = Now.Year.ToString
             Dim fecha As String = dia & " de " & mes(mess) & " de " & anho
-            e.Graphics.DrawString(fecha, New Font("Arial", 10, FontStyle.Bold), Brushes.Black, 30, 165)
+            e.Graphics.DrawString(fecha, fuenteMedia, Brushes.Black, 30, 165)
         Else
-            e.Graphics.DrawString("Tiempo Aproximado-Espera", New Font("Arial", 10, FontStyle.Bold), Brushes.Black, 30, 165)
-            e.Graphics.DrawString(partes(5), New Font("Arial", 10, FontStyle.Bold), Brushes.Black, 90, 185)
+            e.Graphics.DrawString("Tiempo Aproximado-Espera", fuenteMedia, Brushes.Black, 30, 165)
+            e.Graphics.DrawString(partes(5), fuenteMedia, Brushes.Black, 90, 185)
         End If
         Dim AnchoLapiz As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.Black)
         Dim rectangle As System.Drawing.Rectangle = New System.Drawing.Rectangle(22, 2, 200, 210)
         e.Graphics.DrawRectangle(AnchoLapiz, rectangle)
+        AnchoLapiz.Dispose()
+        fuenteGrande.Dispose()
+        fuenteChica.Dispose()
+        fuenteMedia.Dispose()
 
         e.HasMorePages = False
     End Sub
