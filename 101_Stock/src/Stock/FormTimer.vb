@@ -94,10 +94,12 @@ Partial Public Class FormTimer
     End Sub
 
     Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
-        ' Every close request is turned into a hide, whatever its reason, so the form and both
+        ' A close requested by the user is turned into a hide, so the form and both
         ' timers stay alive.
-        e.Cancel = True
-        Hide()
+        If e.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
+            e.Cancel = True
+            Hide()
+        End If
     End Sub
 
     ''' <summary>
