@@ -182,6 +182,8 @@ Partial Public Class FormatoComprobante
         Me.Controls.Add(Linea1)
         Me.Controls.Add(TopLeftColor)
         Me.Controls.Add(BottomRightColor)
+        Me.Controls.Add(PanBtn)
+        Me.Controls.Add(PictureBox6)
         Me.Controls.Add(lblNombre)
         Me.Controls.Add(ImagenEncabezado)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
@@ -252,10 +254,10 @@ Partial Public Class FormatoComprobante
                 If foo.Attributes.GetNamedItem("key").Value = "FormatoComprobanteColor1" Then
                     ' Assigning Color raises ColorChanged, which repaints and refreshes color1 and
                     ' color2.
-                    TopLeftColor.Color = Color.FromName(foo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(foo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If foo.Attributes.GetNamedItem("key").Value = "FormatoComprobanteColor2" Then
-                    BottomRightColor.Color = Color.FromName(foo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(foo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
