@@ -323,7 +323,9 @@ Partial Public Class FormulaCostosServicio
 
     Sub HabilitarCampos()
         txtNumSucursal.ReadOnly = False
+        TextBox3.Enabled = True
         TextBox3.ReadOnly = False
+        Textbox4.Enabled = True
         Textbox4.ReadOnly = False
     End Sub
 
@@ -362,7 +364,7 @@ Partial Public Class FormulaCostosServicio
             TextBox3.Focus()
         ElseIf Textbox4.Text = "" Then
             Mensaje("Ingrese un Número", WinPopup1)
-            TextBox3.Focus()
+            Textbox4.Focus()
         ElseIf TextBox7.Tag = 0 Then
             Mensaje("Ingrese un concepto", WinPopup1)
             TextBox7.Focus()
@@ -503,7 +505,6 @@ Partial Public Class FormulaCostosServicio
                 dtCodigo = sentAjustes.DsRecorrerCodigoSucursalPertenece(EmpCodigo, SucCodigoPertenece)
                 txtNumSucursal.ReadOnly = True
             End If
-            dtCodigo = sentAjustes.DsRecorrerCodigo(EmpCodigo)
             AsignarDataBinds()
             CargarDatos = False
         End If
@@ -1053,8 +1054,8 @@ Partial Public Class FormulaCostosServicio
 
                 DecimalCotizacionProducto()
                 CotizacionMonedaProducto()
-                TxtMoneda18.Text = CDec(dtDatos.Rows(0).Item("COSTOPP"))
-                TxtMoneda19.Text = CDec(dtDatos.Rows(0).Item("ULTIMOCOSTO"))
+                TxtMoneda18.Text = CDec(dtDatos.Rows(0).Item("ULTIMOCOSTO"))
+                TxtMoneda19.Text = CDec(dtDatos.Rows(0).Item("COSTOPP"))
                 TxtMoneda18.TextoSQL(TxtMoneda18.Text)
                 TxtMoneda19.TextoSQL(TxtMoneda19.Text)
 
@@ -1062,8 +1063,14 @@ Partial Public Class FormulaCostosServicio
                     costo = TxtMoneda19.Text
                     cotiproducto = TxtMoneda15.Text
                     cotizacion = TxtMoneda1.Text
+                    If cotizacion = 0 Then
+                        Mensaje("La cotizacion no puede ser 0", WinPopup1)
+                        limpiarDetalle()
+                        TxtMoneda1.Focus()
+                        Exit Sub
+                    End If
                     TxtMoneda4.TextoSQL((costo * cotiproducto) / cotizacion)
-                    costo = TxtMoneda19.Text
+                    costo = TxtMoneda18.Text
 
                     TxtMoneda18.TextoSQL((costo * cotiproducto) / cotizacion)
                     TxtMoneda19.Text = CDec(TxtMoneda4.Text)
@@ -1094,7 +1101,6 @@ Partial Public Class FormulaCostosServicio
         If txtNumSucursal.Text <> "" Then
             codSucursalPertenece = funcion.Validar_Tabla("ISNULL(CODSUCURSALPERTENECE, 0)", "SUCURSAL", "CODSUCURSAL", Val(txtNumSucursal.Tag), EmpCodigo)
             If codSucursalPertenece = 0 Then codSucursalPertenece = txtNumSucursal.Tag
-            codSucursalPertenece = SucCodigo
         End If
     End Sub
 
@@ -1162,10 +1168,13 @@ Partial Public Class FormulaCostosServicio
     Private Sub TextBox7_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox7.Validated
         Mensaje(funcion.validacion_codigo_tabla_dependiente(Me.cmdGrabar, TextBox7, Label29, "CODPRODUCTO", "PRODUCTOS", "DESPRODUCTO", "CODIGOBARRA", EmpCodigo), WinPopup1)
         If Me.cmdGrabar.Enabled = True Then
-            If funcion.Validar_Tabla("CODPRODUCTO", "FORMULACOSTO", "CODPRODUCTO", TextBox7.Tag, EmpCodigo) > 0 Then
+            Dim codFormula As Long = funcion.Validar_Tabla("CODFORMULA", "FORMULACOSTO", "CODPRODUCTO", TextBox7.Tag, EmpCodigo)
+            If codFormula > 0 And codFormula <> Val(TextBox1.Text) Then
                 Mensaje("Servicio ya tiene una formula asignada", WinPopup1)
-                Textbox4.Text = ""
-                Textbox4.Focus()
+                TextBox7.Tag = 0
+                TextBox7.Text = ""
+                Label29.Text = ""
+                TextBox7.Focus()
             End If
         End If
     End Sub
