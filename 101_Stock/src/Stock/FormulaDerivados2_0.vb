@@ -86,10 +86,10 @@ Partial Public Class FormulaDerivados2_0
         For Each elemento In dataLoad("configuration")("Usuario")
             If elemento.Name = "add" Then
                 'Leo mis Datos
-                If elemento.Attributes.GetNamedItem("key").Value = "MadreColor1" Then
+                If elemento.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
                     TopLeftColor.Color = System.Drawing.Color.FromName(elemento.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If elemento.Attributes.GetNamedItem("key").Value = "MadreColor2" Then
+                If elemento.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
                     BottomRightColor.Color = System.Drawing.Color.FromName(elemento.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
@@ -412,6 +412,7 @@ Partial Public Class FormulaDerivados2_0
         If cmdGrabar.Text = "&Grabar Mod." Then
             cmdGrabar.Text = "&Grabar"
         Else
+            Textbox4.Tag = Principal.funcion.Validar_Tabla("CODFORMULA", "PRODUCCIONDERIVADOFORMULA", "NUMFORMULA", Textbox4.Text, Principal.EmpCodigo)
             AsignarDataBindsBuscar(Textbox4.Tag)
         End If
     End Sub
@@ -435,7 +436,7 @@ Partial Public Class FormulaDerivados2_0
             Exit Sub
         End If
 
-        If Principal.funcion.Validar_Tabla_Sin_Empresa("CODORDENPRODUCCION", "ORDENPRODUCCIONDERIVADODETALLE", "CODFORMULA", Val(Textbox4.Text)) > 0 Then
+        If Principal.funcion.Validar_Tabla_Sin_Empresa("CODORDENPRODUCCION", "ORDENPRODUCCIONDERIVADODETALLE", "CODFORMULA", Val(Textbox4.Tag)) > 0 Then
             Principal.Mensaje("Esta Fórmula no se puede eliminar por que forma parte de una Orden de Producción", WinPopup1)
             Exit Sub
         End If
