@@ -67,8 +67,8 @@ Partial Public Class FormulaPasta
         Dim nodo As XmlNode
         For Each nodo In documento("configuration")("Usuario")
             If nodo.Name = "add" Then
-                If nodo.Attributes.GetNamedItem("key").Value = "MadreColor1" Then TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
-                If nodo.Attributes.GetNamedItem("key").Value = "MadreColor2" Then BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
+                If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString() & "Color1" Then TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
+                If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString() & "Color2" Then BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString())
             End If
         Next
     End Sub
@@ -328,6 +328,7 @@ Partial Public Class FormulaPasta
             If cmdGrabar.Text = "&Grabar Mod." Then
                 cmdGrabar.Text = "&Grabar"
             Else
+                Textbox4.Tag = Principal.funcion.Validar_Tabla("CODFORMULA", "PRODUCCIONPASTAFORMULA", "NUMFORMULA", Textbox4.Text, CStr(Principal.EmpCodigo))
                 AsignarDataBindsBuscar(CLng(Textbox4.Tag))
             End If
         End If
@@ -346,7 +347,7 @@ Partial Public Class FormulaPasta
 
     Private Sub Eliminar()
         If Val(Textbox4.Text) = 0 Then Exit Sub
-        If Principal.funcion.Validar_Tabla_Sin_Empresa("CODORDENPRODUCCION", "ORDENPRODUCCIONPASTADETALLE", "CODFORMULA", CStr(Val(Textbox4.Text))) > 0 Then
+        If Principal.funcion.Validar_Tabla_Sin_Empresa("CODORDENPRODUCCION", "ORDENPRODUCCIONPASTADETALLE", "CODFORMULA", CStr(Val(Textbox4.Tag))) > 0 Then
             Principal.Mensaje("Esta Fórmula no se puede eliminar por que forma parte de una Orden de Producción", WinPopup1)
         Else
             If MsgBox("¿Desea eliminar esta Fórmula?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Fórmula") = MsgBoxResult.Yes Then
