@@ -67,10 +67,10 @@ Partial Public Class FormulaPreMezclaDerivados
         Dim hijo As System.Xml.XmlNode
         For Each hijo In xml("configuration")("Usuario")
             If hijo.Name = "add" Then
-                If hijo.Attributes.GetNamedItem("key").Value = "MadreColor1" Then
+                If hijo.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
                     TopLeftColor.Color = Color.FromName(hijo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If hijo.Attributes.GetNamedItem("key").Value = "MadreColor2" Then
+                If hijo.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
                     BottomRightColor.Color = Color.FromName(hijo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
@@ -357,6 +357,7 @@ Partial Public Class FormulaPreMezclaDerivados
         If cmdGrabar.Text = "&Grabar Mod." Then
             cmdGrabar.Text = "&Grabar"
         Else
+            Textbox4.Tag = funcion.Validar_Tabla("CODFORMULA", "PRODUCCIONPREMEZCLAFORMULA", "NUMFORMULA", Textbox4.Text, EmpCodigo)
             AsignarDataBindsBuscar(Textbox4.Tag)
         End If
     End Sub
@@ -374,7 +375,7 @@ Partial Public Class FormulaPreMezclaDerivados
 
     Private Sub Eliminar()
         If Val(Textbox4.Text) = 0 Then Exit Sub
-        If funcion.Validar_Tabla_Sin_Empresa("CODORDENPRODUCCION", "ORDENPRODUCCIONPREMEZCLADETALLE", "CODFORMULA", Val(Textbox4.Text)) > 0 Then
+        If funcion.Validar_Tabla_Sin_Empresa("CODORDENPRODUCCION", "ORDENPRODUCCIONPREMEZCLADETALLE", "CODFORMULA", Val(Textbox4.Tag)) > 0 Then
             Mensaje("Esta Fórmula no se puede eliminar por que forma parte de una Orden de Producción", WinPopup1)
             Exit Sub
         End If
@@ -528,6 +529,8 @@ Partial Public Class FormulaPreMezclaDerivados
 
     Private Sub MonedaCotizacion()
         Try
+            TxtMoneda1.Text = "0"
+            TxtMoneda2.Text = "0"
             Dim ds As New DataSet
             DecimalMoneda()
             ds = funcion.Moneda_Cotizacion(EmpCodigo, TextBox6.Tag, Fecha1.FechaCadena)
@@ -820,6 +823,11 @@ Partial Public Class FormulaPreMezclaDerivados
                     costoPromedio = TxtMoneda19.Text
                     cotiproducto = TxtMoneda15.Text
                     cotizacion = TxtMoneda1.Text
+                    If cotizacion = 0 Then
+                        Mensaje("No existe una cotización cargada para la fecha " + Fecha1.FechaCadena + " , por favor ingrese una", WinPopup1)
+                        TextBox9.Focus()
+                        Exit Sub
+                    End If
                     TxtMoneda4.TextoSQL(costoPromedio * cotiproducto / cotizacion)
                     TxtMoneda19.TextoSQL(costoPromedio * cotiproducto / cotizacion)
                     TxtMoneda18.TextoSQL(CDec(TxtMoneda4.Text))
