@@ -398,6 +398,7 @@ Partial Public Class FormulaProduccionDerivado
             If cmdGrabar.Text = "&Grabar Mod." Then
                 cmdGrabar.Text = "&Grabar"
             Else
+                Textbox4.Tag = funcion.Validar_Tabla("CODFORMULA", "PRODUCCIONDERIVADOFORMULA", "NUMFORMULA", Textbox4.Text, EmpCodigo)
                 AsignarDataBindsBuscar(Textbox4.Tag)
             End If
 
@@ -577,6 +578,8 @@ Partial Public Class FormulaProduccionDerivado
     Private Sub MonedaCotizacion()
 
         Try
+            TxtMoneda1.Text = "0"
+            TxtMoneda2.Text = "0"
             Dim DataBaseLocal As New DataSet
             DecimalMoneda()
             DataBaseLocal = funcion.Moneda_Cotizacion(EmpCodigo, TextBox6.Tag, Fecha1.FechaCadena)
@@ -890,6 +893,12 @@ Partial Public Class FormulaProduccionDerivado
                 TxtMoneda19.TextoSQL(TxtMoneda19.Text)
 
                 If TextBox10.Tag <> TextBox6.Tag Then
+
+                    If Not IsNumeric(TxtMoneda1.Text) OrElse Not IsNumeric(TxtMoneda15.Text) OrElse CDec(TxtMoneda1.Text) = 0 Then
+                        Mensaje("No existe una cotización cargada para la fecha " & Fecha1.FechaCadena & " , por favor ingrese una", WinPopup1)
+                        TextBox9.Focus()
+                        Exit Sub
+                    End If
 
                     costo = CDec(TxtMoneda18.Text)
                     costoPromedio = CDec(TxtMoneda19.Text)
