@@ -27,6 +27,8 @@ Partial Public Class FormulaProduccionFabrica
 
     Private Sub MonedaCotizacion()
         Try
+            TxtMoneda1.Text = "0"
+            TxtMoneda2.Text = "0"
             Dim dtDat As New DataSet
             Dim Cotizacion1 As String
             Dim Cotizacion2 As String
@@ -376,9 +378,15 @@ Partial Public Class FormulaProduccionFabrica
                     costoPromedio = TxtMoneda19.Text
                     cotiproducto = TxtMoneda15.Text
                     cotizacion = TxtMoneda1.Text
+                    If cotizacion = 0 Then
+                        Mensaje("No existe una cotización cargada para la fecha " & Fecha1.FechaCadena & " , por favor ingrese una", WinPopup1)
+                        limpiarDetalle()
+                        TextBox9.Focus()
+                        Exit Sub
+                    End If
                     TxtMoneda4.TextoSQL(CDec((costoPromedio * cotiproducto) / cotizacion))
                     TxtMoneda19.TextoSQL(CDec((costoPromedio * cotiproducto) / cotizacion))
-                    TxtMoneda18.TextoSQL(CDec(TxtMoneda4.Text))
+                    TxtMoneda18.TextoSQL(CDec((costo * cotiproducto) / cotizacion))
                 Else
                     TxtMoneda4.TextoSQL(CDec(TxtMoneda19.Text))
                 End If
