@@ -36,7 +36,7 @@ Partial Public Class FormulaProduccionFabrica
                 MakeTotalesProducto()
 
             Else
-                Me.dgDetalleProducto.UnSelect(dgDetalle.CurrentRowIndex)
+                Me.dgDetalleProducto.UnSelect(dgDetalleProducto.CurrentRowIndex)
                 TextBox1.Focus()
             End If
             limpiarDetalleProducto()
