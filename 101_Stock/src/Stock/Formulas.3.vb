@@ -293,7 +293,7 @@ Partial Public Class formulas
             While dr.Read
                 TextBox9.Text = dr.Item("codigobarra")
                 TextBox10.Text = dr.Item("desproducto")
-                TxtMoneda3.Text = TxtMoneda3.Text
+                TxtMoneda3.TextoSQL(dr.Item("cantidad"))
                 TextBox3.Text = dr.Item("nummedida")
                 TextBox3.Tag = dr.Item("codmedida")
 
