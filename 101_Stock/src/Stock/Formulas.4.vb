@@ -651,8 +651,8 @@ Partial Public Class formulas
 
         TxtMoneda6.TxtMonedaDecimales = candecimales
         TxtMoneda8.TxtMonedaDecimales = candecimales
-        TxtMoneda9.Text = candecimales
-        TxtMoneda10.Text = candecimales
+        TxtMoneda9.TxtMonedaDecimales = candecimales
+        TxtMoneda10.TxtMonedaDecimales = candecimales
     End Sub
 
 
