@@ -404,20 +404,20 @@ Namespace Stock
                 "LTRIM(ISNULL(RTRIM(APELLIDO),'') + ' ' + ISNULL(RTRIM(NOMBRE),''))", "CLIENTES", "CODCLIENTE", codCliente.ToString(), Principal.EmpCodigo).ToString().Trim()
             Dim ruc As String = sentFuncion.Descripcion_Tabla("RTRIM(ISNULL(RUC,''))", "CLIENTES", "CODCLIENTE", codCliente.ToString(), Principal.EmpCodigo).ToString().Trim()
             Dim numCedula As String = sentFuncion.Descripcion_Tabla("RTRIM(ISNULL(NUMCEDULA,''))", "CLIENTES", "CODCLIENTE", codCliente.ToString(), Principal.EmpCodigo).ToString().Trim()
-            _codVendedor = sentFuncion.Validar_Tabla("ISNULL(CODVENDEDOR,0)", "CLIENTES", "CODCLIENTE", codCliente.ToString(), Principal.EmpCodigo)
-            _codLista = sentFuncion.Validar_Tabla("ISNULL(CODLISTA,0)", "CLIENTES", "CODCLIENTE", codCliente.ToString(), Principal.EmpCodigo)
+            Dim codVendedor As Long = sentFuncion.Validar_Tabla("ISNULL(CODVENDEDOR,0)", "CLIENTES", "CODCLIENTE", codCliente.ToString(), Principal.EmpCodigo)
+            Dim codLista As Long = sentFuncion.Validar_Tabla("ISNULL(CODLISTA,0)", "CLIENTES", "CODCLIENTE", codCliente.ToString(), Principal.EmpCodigo)
 
             If nombre = "" Then
                 MessageBox.Show("El cliente seleccionado no posee nombre o razón social.", "Cliente", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             End If
 
-            If _codVendedor <= 0 Then
+            If codVendedor <= 0 Then
                 MessageBox.Show("El cliente seleccionado no posee vendedor asignado.", "Cliente", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             End If
 
-            If _codLista <= 0 Then
+            If codLista <= 0 Then
                 MessageBox.Show("El cliente seleccionado no posee lista de precios asignada.", "Cliente", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             End If
@@ -425,6 +425,8 @@ Namespace Stock
             ' The customer code is replaced only after every check passes, so a rejected customer
             ' leaves the previous one in place.
             _codCliente = codCliente
+            _codVendedor = codVendedor
+            _codLista = codLista
             txtNombreRazonSocial.Text = nombre
 
             If ruc <> "" Then
@@ -932,6 +934,7 @@ Namespace Stock
 
                     DialogResult = Windows.Forms.DialogResult.OK
                     Close()
+                    Exit Sub
                 End If
 
                 MessageBox.Show("Factura generada correctamente." & vbCrLf & vbCrLf & "La habitación quedó pendiente de limpieza.", "Facturación", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -1009,9 +1012,8 @@ Namespace Stock
                     CargarCliente()
                     KeyAscii = 0
                 End If
-                ' The "*" key (42) opens the customer search. It fills the boxes and the Tag but
-                ' does not change the customer used for the sale, which is resolved again when
-                ' saving.
+                ' The "*" key (42) opens the customer search. A picked customer is loaded through
+                ' CargarCliente.
                 If KeyAscii = 42 And Not txtRucCi.ReadOnly Then
                     MdBuscador.Buscar_Tabla_Ultimo("CLIENTES", "LTRIM(ISNULL(RTRIM(APELLIDO),'')+' '+ISNULL(RTRIM(NOMBRE),''))", "CODCLIENTE", "NUMCLIENTE", "Buscar Clientes", "", "", "", "", "", "", "", "", "", "", "")
                     If MdBuscador.Campo_clave_tablas = 0 Then
@@ -1020,8 +1022,7 @@ Namespace Stock
                         txtNombreRazonSocial.Text = ""
                     Else
                         txtRucCi.Tag = MdBuscador.Campo_clave_tablas
-                        txtRucCi.Text = sentFuncion.Descripcion_Tabla("NUMCLIENTE", "CLIENTES", "CODCLIENTE", MdBuscador.Campo_clave_tablas, Principal.EmpCodigo)
-                        txtNombreRazonSocial.Text = sentFuncion.Descripcion_Tabla("LTRIM(ISNULL(RTRIM(APELLIDO),'')+' '+ISNULL(RTRIM(NOMBRE),''))", "CLIENTES", "CODCLIENTE", MdBuscador.Campo_clave_tablas, Principal.EmpCodigo)
+                        CargarCliente(CLng(MdBuscador.Campo_clave_tablas))
                     End If
                     e.Handled = True
                 End If
