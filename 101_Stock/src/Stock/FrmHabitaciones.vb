@@ -404,7 +404,7 @@ Partial Public Class FrmHabitaciones
     End Sub
 
     ''' <summary>
-    ''' Free rooms are counted per type only for the exact codes "EST", "SUI" and "LU". A free room
+    ''' Free rooms are counted per type only for the exact codes "EST", "SUI" and "LUJ". A free room
     ''' with any other code counts only toward the total. The total is every card, whatever the
     ''' filter shows.
     ''' </summary>
@@ -427,7 +427,7 @@ Partial Public Class FrmHabitaciones
                             libresEstandar += 1
                         Case "SUI"
                             libresSuite += 1
-                        Case "LU"
+                        Case "LUJ"
                             libresLujo += 1
                     End Select
 
