@@ -97,6 +97,8 @@ Partial Public Class FrmLiberarHabitacionEmergencia
 
 		If resp <> Windows.Forms.DialogResult.Yes Then Return
 
+		Dim recargado As Boolean = False
+
 		Try
 			' Both buttons stay disabled during the call so the same room cannot be sent twice.
 			btnLiberar.Enabled = False
@@ -119,6 +121,7 @@ Partial Public Class FrmLiberarHabitacionEmergencia
 								MessageBoxButtons.OK,
 								MessageBoxIcon.Information)
 
+				recargado = True
 				CargarHabitaciones()
 			Else
 				MessageBox.Show("No se pudo liberar la habitación.",
@@ -135,12 +138,13 @@ Partial Public Class FrmLiberarHabitacionEmergencia
 							MessageBoxIcon.Error)
 
 			' The list is reloaded after an error so it matches the stored state.
+			recargado = True
 			CargarHabitaciones()
 		Finally
 			btnActualizar.Enabled = True
 
-			' Release stays disabled when no rows remain.
-			If dgvHabitaciones.Rows.Count > 0 Then
+			' Release stays disabled when no rows remain; after a reload the load sets it.
+			If Not recargado AndAlso dgvHabitaciones.Rows.Count > 0 Then
 				btnLiberar.Enabled = True
 			End If
 		End Try
