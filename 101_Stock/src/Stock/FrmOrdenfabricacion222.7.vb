@@ -255,7 +255,7 @@ Partial Public Class FrmOrdenfabricacion222
                 Me.TxtMoneda36.Focus()
             End If
         Else
-            Me.TextBox29.Focus()
+            Me.TextBox13.Focus()
         End If
     End Sub
 
@@ -601,7 +601,7 @@ Partial Public Class FrmOrdenfabricacion222
     ''' Chooses which production proposal to load. A blank box loads nothing.
     ''' </summary>
     Private Sub TextBox24_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox24.Validated
-        If Me.TextBox24.Text.Trim <> "" Then
+        If IsNumeric(Me.TextBox24.Text) Then
             ' Text is compared with the number 1 through VB's implicit conversion, so "1" or "01"
             ' load the in-line proposal. Any other number loads the shop proposal.
             If Me.TextBox24.Text = 1 Then
