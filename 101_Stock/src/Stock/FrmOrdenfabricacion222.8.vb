@@ -178,9 +178,9 @@ Partial Public Class FrmOrdenfabricacion222
         If DataGrid1.DataSource Is Nothing Then Exit Sub
 
         Dim RowNumber As Integer = DataGrid1.CurrentCell.RowNumber
-        ' Row 0 holds the locked header of sizes. The grid is read-only while the cursor is on it
-        ' and editable on any other row.
-        If RowNumber = 0 Then
+        ' Row 0 holds the locked header of sizes when DetcurvaTalle has rows. The grid is read-only
+        ' while the cursor is on that header and editable on any other row.
+        If RowNumber = 0 AndAlso DetcurvaTalle.Rows.Count > 0 Then
             DataGrid1.ReadOnly = True
         Else
             DataGrid1.ReadOnly = False
