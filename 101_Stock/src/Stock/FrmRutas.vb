@@ -19,8 +19,8 @@ Partial Public Class frmRutas
 
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
-        ' These names are what Rutas_Closing writes to the settings file. Color.FromName reads
-        ' them back in Configuraciones.
+        ' These names are what Rutas_Closing writes to the settings file. Funcion.AColor reads
+        ' them back in Configuraciones, whether known names or ARGB hex.
         Color1 = Me.TopLeftColor.Color.Name.ToString()
         Color2 = Me.BottomRightColor.Color.Name.ToString()
     End Sub
@@ -74,10 +74,10 @@ Partial Public Class frmRutas
                     End If
                 End If
                 If ELE.Attributes.GetNamedItem("key").Value = "RutasColor1" Then
-                    TopLeftColor.Color = Color.FromName(ELE.Attributes.GetNamedItem("value").Value.ToString())
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(ELE.Attributes.GetNamedItem("value").Value.ToString())
                 End If
                 If ELE.Attributes.GetNamedItem("key").Value = "RutasColor2" Then
-                    BottomRightColor.Color = Color.FromName(ELE.Attributes.GetNamedItem("value").Value.ToString())
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(ELE.Attributes.GetNamedItem("value").Value.ToString())
                 End If
 
             End If
@@ -419,8 +419,9 @@ Partial Public Class frmRutas
         If Val(TextBox4.Text) <> 0 Then
             Dim _msg As New frmMensaje
             _msg.lblMensaje.Text = "Esta seguro de eliminar la Ruta " & Me.TextBox2.Text & "?"
-            _msg.ShowDialog()
-            If _msg.DialogResult = DialogResult.Yes Then
+            Dim resultado As DialogResult = _msg.ShowDialog()
+            _msg.Dispose()
+            If resultado = DialogResult.Yes Then
                 If sentRuta.Eliminar(TextBox4.Text) = True Then
                     Limpiar()
                     CargarDatos = True
