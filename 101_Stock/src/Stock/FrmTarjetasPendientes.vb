@@ -379,7 +379,7 @@ Partial Public Class FrmTarjetasPendientes
                                                                                           codTarjeta,
                                                                                           numVoucher)
 
-                ' When the insert returns False, no message is shown and the selection and typed
+                ' When the insert returns False, an error message is shown and the selection and typed
                 ' data stay as they were.
                 If resultado = True Then
                     MessageBox.Show("Los datos de la tarjeta fueron registrados correctamente.",
@@ -395,6 +395,9 @@ Partial Public Class FrmTarjetasPendientes
 
                     dgvVentas.ClearSelection()
                     dgvVentas.CurrentCell = Nothing
+                Else
+                    MessageBox.Show("No se pudieron registrar los datos de la tarjeta.",
+                                    "Tarjetas", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
 
             End If
