@@ -1030,6 +1030,12 @@ Partial Public Class FrmVentaPostEstadia
     End Function
 
     Private Function SeleccionarComprobante(ByVal seleccionarTicket As Boolean) As Boolean
+        Dim esTicketAnterior As Boolean = esTicketSeleccionado
+        Dim codComprobanteAnterior As Long = codComprobante
+        Dim nroTimbradoAnterior As String = nroTimbrado
+        Dim inicioValidezAnterior As String = inicioValidezTimbrado
+        Dim impresoraAnterior As String = nombreImpresoraActual
+        Dim seleccionOk As Boolean = False
         Try
             esTicketSeleccionado = seleccionarTicket
 
@@ -1103,10 +1109,19 @@ Partial Public Class FrmVentaPostEstadia
             CargarNumeroComprobantePrevio()
             ActualizarBotonesTipoComprobante()
 
+            seleccionOk = True
             Return True
         Catch ex As Exception
             MessageBox.Show("No se pudo seleccionar el comprobante." & vbCrLf & vbCrLf & ex.Message, "Comprobante", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+        Finally
+            If Not seleccionOk Then
+                esTicketSeleccionado = esTicketAnterior
+                codComprobante = codComprobanteAnterior
+                nroTimbrado = nroTimbradoAnterior
+                inicioValidezTimbrado = inicioValidezAnterior
+                nombreImpresoraActual = impresoraAnterior
+            End If
         End Try
     End Function
 
@@ -1667,7 +1682,7 @@ Partial Public Class FrmVentaPostEstadia
                 car = 0
             End If
 
-            ' '*' opens the client search. This path sets only Tag and the two text boxes.
+            ' '*' opens the client search. A picked client is loaded through CargarCliente.
             ' codClienteActual changes only through CargarCliente.
             If (car = 42) And txtDocumento.ReadOnly = False Then
                 MdBuscador.Buscar_Tabla_Ultimo("CLIENTES", "LTRIM(ISNULL(RTRIM(APELLIDO),'')+' '+ISNULL(RTRIM(NOMBRE),''))", "CODCLIENTE", "NUMCLIENTE", "Buscar Clientes", "", "", "", "", "", "", "", "", "", "", "")
@@ -1677,8 +1692,7 @@ Partial Public Class FrmVentaPostEstadia
                     txtCliente.Text = ""
                 Else
                     txtDocumento.Tag = MdBuscador.Campo_clave_tablas
-                    txtDocumento.Text = sentFuncion.Descripcion_Tabla("NUMCLIENTE", "CLIENTES", "CODCLIENTE", MdBuscador.Campo_clave_tablas, Principal.EmpCodigo)
-                    txtCliente.Text = sentFuncion.Descripcion_Tabla("LTRIM(ISNULL(RTRIM(APELLIDO),'')+' '+ISNULL(RTRIM(NOMBRE),''))", "CLIENTES", "CODCLIENTE", MdBuscador.Campo_clave_tablas, Principal.EmpCodigo)
+                    CargarCliente(CLng(MdBuscador.Campo_clave_tablas))
                 End If
                 e.Handled = True
             End If
