@@ -226,9 +226,9 @@ Partial Public Class GeneraDatosPalm
             ' each column already holds.
             archivo.AppendText(dtDescripcion.Rows(i).Item("FAMILIA") & dtDescripcion.Rows(i).Item("LINEA") & dtDescripcion.Rows(i).Item("RUBRO") & dtDescripcion.Rows(i).Item("CODIGOPRODUCTO") & dtDescripcion.Rows(i).Item("PRODUCTO") & dtDescripcion.Rows(i).Item("EXISTENCIA") & dtDescripcion.Rows(i).Item("EMBALAJE") & dtDescripcion.Rows(i).Item("CONTENIDOENEMBALAJE") & dtDescripcion.Rows(i).Item("CANTIDADENCAJA") & dtDescripcion.Rows(i).Item("PRECIOMINORISTA") & dtDescripcion.Rows(i).Item("PRECIOMAYORISTA") & dtDescripcion.Rows(i).Item("PRECIOMINORISTACHACO") & dtDescripcion.Rows(i).Item("PRECIOMAYORISTACHACO") & vbCrLf)
         Next
-        ' SaveFile with PlainText replaces any existing Stock.txt in the chosen folder.
-        archivo.SaveFile(directorio & "\Stock.txt", RichTextBoxStreamType.PlainText)
         Try
+            ' SaveFile with PlainText replaces any existing Stock.txt in the chosen folder.
+            archivo.SaveFile(directorio & "\Stock.txt", RichTextBoxStreamType.PlainText)
         Catch ex As Exception
             MsgBox(ex.ToString)
             Mensaje("Dirección No Válida")
@@ -278,7 +278,12 @@ Partial Public Class GeneraDatosPalm
             ' before CRLF. TIPOLISTA itself is not padded.
             archivo.AppendText(dtDescripcion.Rows(i).Item("CODIGOVENDEDOR") & Chr(9) & dtDescripcion.Rows(i).Item("NOMBREVENDEDOR") & Chr(9) & dtDescripcion.Rows(i).Item("CODIGOCLIENTE") & Chr(9) & dtDescripcion.Rows(i).Item("NOMBRECLIENTE") & Chr(9) & dtDescripcion.Rows(i).Item("DIRECCION") & Chr(9) & dtDescripcion.Rows(i).Item("TELEFONO") & Chr(9) & dtDescripcion.Rows(i).Item("LIMITECREDITO") & Chr(9) & dtDescripcion.Rows(i).Item("TIPOLISTA") & Chr(9) & vbCrLf)
         Next
-        archivo.SaveFile(directorio & "\Ruta.txt", RichTextBoxStreamType.PlainText)
+        Try
+            archivo.SaveFile(directorio & "\Ruta.txt", RichTextBoxStreamType.PlainText)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            Mensaje("Dirección No Válida")
+        End Try
         Mensaje("Exportación finalizada")
     End Sub
     Public Sub Mensaje(ByVal mensaje_desplegar As String)
