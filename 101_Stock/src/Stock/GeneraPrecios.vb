@@ -720,8 +720,8 @@ Partial Public Class GeneraPrecios
         ElseIf genact = 1 Then
 
             ' Generation is refused if PRECIO already has rows for this list and company.
-            ' CLng(Val(...)) turns the typed number into a plain integer, so "0012" becomes 12.
-            If sentfuncion.Validar_NumCodigo("codlista", "PRECIO", "CODLISTA=" + CLng(Val(TextBox6.Text)).ToString() + " AND CODEMPRESA=", EmpCodigo) Then
+            ' CLng(Val(...)) turns the list's internal code held in Tag into a plain integer.
+            If sentfuncion.Validar_NumCodigo("codlista", "PRECIO", "CODLISTA=" + CLng(Val(TextBox6.Tag)).ToString() + " AND CODEMPRESA=", EmpCodigo) Then
                 Mensaje("Ya se generó la lista " + TextBox6.Text, Nothing)
                 TextBox6.Focus()
                 Exit Sub
@@ -738,6 +738,7 @@ Partial Public Class GeneraPrecios
     Private Sub MonedaCotizacion()
 
         Try
+            TxtMoneda2.TextoSQL("")
             Dim MyDsMo As New DataSet
             MyDsMo = funcion.Moneda_Cotizacion(EmpCodigo, TextBox3.Tag, Now.ToShortDateString)
             TxtMoneda2.DataBindings.Clear()
