@@ -277,7 +277,12 @@ Partial Public Class GeneracionDeComisiones
 
             'LLENAR GRID
             Dim tablacomisiones = generador.obtenerProcesos()
-            datagridcomisiones.DataSource = tablacomisiones
+            If Not Me.IsDisposed Then
+                Me.BeginInvoke(New Action(Sub()
+                                              datagridcomisiones.DataSource = tablacomisiones
+                                              formatearGrid()
+                                          End Sub))
+            End If
             If cantidadventas > 0 Then
             Else
                 Dim result As DialogResult = MessageBox.Show("No hay ventas para procesar en este rango de fechas, Verifique!", "Generacion de Comisiones de Vendedores", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
@@ -287,6 +292,7 @@ Partial Public Class GeneracionDeComisiones
         Catch ex As Exception
             Dim result As DialogResult = MessageBox.Show("Error al generar: " & ex.Message, "Generacion de Comisiones de Vendedores", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         Finally
+            Try
             If cantidadventas > 0 Then
                 ' The success path runs only when cantidadventas is above zero at this point. It
                 ' shows the completion panel, whose timer later resets the form. Otherwise, on an
@@ -303,6 +309,9 @@ Partial Public Class GeneracionDeComisiones
                                               ejecutandose = False
                                           End Sub))
             End If
+            Catch ex As InvalidOperationException
+                ' El formulario ya se cerró; no hay controles que actualizar.
+            End Try
         End Try
     End Function
 
