@@ -52,6 +52,7 @@ Partial Public Class GeneracionProductos
     Dim OrdenListaPrecio As String
     Dim CodProcedencia As String
     Dim CoheFiciente As Decimal
+    Dim valoresConvertidos As Boolean = False
 
     Sub Configuraciones()
         Dim archivo As System.IO.FileInfo
@@ -351,6 +352,7 @@ Partial Public Class GeneracionProductos
         productoactivo = DsMover.Tables("Table").Rows(0)("productoactivo")
         ultimocosto = DsMover.Tables("Table").Rows(0)("ultimocosto")
         porcencomi = DsMover.Tables("Table").Rows(0)("porcencomi")
+        valoresConvertidos = False
 
         Label2.DataBindings.Add(New Binding("Text", DsMover, "Table.DESPRODUCTO"))
         Label6.DataBindings.Add(New Binding("Text", DsMover, "Table.DESCOLOR"))
@@ -602,7 +604,7 @@ Partial Public Class GeneracionProductos
     End Sub
 
     Private Sub TextBox2_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.Validated
-        If TextBox1.Text.Length > 0 Then
+        If TextBox2.Text.Length > 0 Then
             Label10.Text = ""
             If sentFuncion.Validar_Tabla_cod_string("NUMCOLOR", "COLOR", "NUMCOLOR", TextBox2.Text, EmpCodigo) = False Then
                 Mensaje("Codigo de Color no existe")
@@ -624,11 +626,12 @@ Partial Public Class GeneracionProductos
                     CheckedListBox1.Items.Add(CodTalle, False)
                 End While
             Catch
-
+                Mensaje("Ha ocurrido un error al cargar los Talles")
             Finally
                 dr.Close()
             End Try
         Catch
+            Mensaje("Ha ocurrido un error al cargar los Talles")
         End Try
     End Sub
     Private Sub cmdGenerar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGenerar.Click
@@ -652,16 +655,19 @@ Partial Public Class GeneracionProductos
         numprodbase = Cadenas.Extrae(codigobarra, 15, 1)
 
         numcolor = TextBox2.Text.Trim
-        ultimocosto = ultimocosto.Replace(".", "")
-        ultimocosto = ultimocosto.Replace(",", ".")
-        costoanterior = costoanterior.Replace(".", "")
-        costoanterior = costoanterior.Replace(",", ".")
-        stockminimo = stockminimo.Replace(".", "")
-        stockminimo = stockminimo.Replace(",", ".")
-        stockmaximo = stockmaximo.Replace(".", "")
-        stockmaximo = stockmaximo.Replace(",", ".")
-        porcencomi = porcencomi.Replace(".", "")
-        porcencomi = porcencomi.Replace(",", ".")
+        If Not valoresConvertidos Then
+            ultimocosto = ultimocosto.Replace(".", "")
+            ultimocosto = ultimocosto.Replace(",", ".")
+            costoanterior = costoanterior.Replace(".", "")
+            costoanterior = costoanterior.Replace(",", ".")
+            stockminimo = stockminimo.Replace(".", "")
+            stockminimo = stockminimo.Replace(",", ".")
+            stockmaximo = stockmaximo.Replace(".", "")
+            stockmaximo = stockmaximo.Replace(",", ".")
+            porcencomi = porcencomi.Replace(".", "")
+            porcencomi = porcencomi.Replace(",", ".")
+            valoresConvertidos = True
+        End If
         If CheckedListBox1.CheckedItems.Count = 0 Then
             Mensaje("Debe indicar al menos un talle de producto a generar")
         Else
@@ -741,9 +747,11 @@ Partial Public Class GeneracionProductos
 
         If CheckedListBox1.CheckedItems.Count = 0 Then
         Else
-            For cont = 0 To CheckedListBox1.CheckedItems.Count - 1
-                numtalle = Cadenas.Extrae(CheckedListBox1.CheckedItems(cont).ToString(), 1, 3)
-                destalle = Cadenas.Extrae(CheckedListBox1.CheckedItems(cont).ToString(), 6, Len(CheckedListBox1.CheckedItems(cont)) - 6)
+            Dim indicesMarcados(CheckedListBox1.CheckedIndices.Count - 1) As Integer
+            CheckedListBox1.CheckedIndices.CopyTo(indicesMarcados, 0)
+            For cont = 0 To indicesMarcados.Length - 1
+                numtalle = Cadenas.Extrae(CheckedListBox1.Items(indicesMarcados(cont)).ToString(), 1, 3)
+                destalle = Cadenas.Extrae(CheckedListBox1.Items(indicesMarcados(cont)).ToString(), 6, Len(CheckedListBox1.Items(indicesMarcados(cont))) - 6)
 
                 codigobarra = AllTrim(codbase)
                 codigobarra = codigobarra & Replicate("0", 5 - Len(AllTrim(numcolor)))
@@ -755,7 +763,7 @@ Partial Public Class GeneracionProductos
                     textoMensaje = "Este producto " & codigobarra & ", que intenta generar, ya existe"
 
                     MessageBox.Show(textoMensaje)
-                    CheckedListBox1.SetItemChecked(x, False)
+                    CheckedListBox1.SetItemChecked(indicesMarcados(cont), False)
                 Else
                     MakeDataGenerar()
                 End If
