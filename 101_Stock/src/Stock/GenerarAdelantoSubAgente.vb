@@ -42,7 +42,7 @@ Partial Public Class GenerarAdelantoSubAgente
         'Armo un gradiente, desde el color superior izquierdo al inferior derecho
         Color1 = TopLeftColor.Color.Name.ToString
         ' These names are what _Closing writes back, and Configuraciones restores them through
-        ' Color.FromName.
+        ' Funcion.AColor, also as ARGB hex when the color has no predefined name.
         Color2 = BottomRightColor.Color.Name.ToString
 
     End Sub
@@ -105,13 +105,13 @@ Partial Public Class GenerarAdelantoSubAgente
 
                 'COLOR 1
                 If itemNodeI.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(itemNodeI.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(itemNodeI.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
 
                 'COLOR 2
                 If itemNodeI.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(itemNodeI.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(itemNodeI.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
@@ -174,9 +174,9 @@ Partial Public Class GenerarAdelantoSubAgente
         End If
     End Sub
     Private Sub Limpiar()
-        ' Defaults the range to the first day of the current month through today. Str adds a
-        ' leading space before each positive number.
-        Fecha1.Text = ("01" & Str(Now.Month) & Str(Now.Year))
+        ' Defaults the range to the first day of the current month through today. Both dates
+        ' use the short date format.
+        Fecha1.Text = New Date(Now.Year, Now.Month, 1).ToShortDateString
         Fecha2.Text = Now.ToShortDateString
         TextBox11.Text = ""
         Campo_clave_tablas = 0
@@ -254,6 +254,7 @@ Partial Public Class GenerarAdelantoSubAgente
             ' The rethrown exception carries only the message text.
             Throw New Exception(Err.Description)
         Finally
+            If Not dr Is Nothing Then dr.Close()
             ' The summary message is shown even when reading fails.
             If cont = 0 Then
                 Dim msj As String = "Registros verificados... No existen duplicaciones... "
@@ -288,6 +289,7 @@ Partial Public Class GenerarAdelantoSubAgente
         Catch ex As Exception
             Throw New Exception(Err.Description)
         Finally
+            If Not dr Is Nothing Then dr.Close()
             If cont = 0 Then
                 Dim msj As String = "Registros verificados... No existen duplicaciones... "
                 Mensaje(msj, Nothing)
