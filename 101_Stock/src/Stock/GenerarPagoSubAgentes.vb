@@ -210,17 +210,23 @@ Partial Public Class GenerarPagoSubAgentes
         ' clients message counts both lists together.
         cont = 0
         Dim dr As SqlDataReader = funcion.VerificaDuplicadosProveedores(EmpCodigo)
+        Dim verificado As Boolean = False
         Try
             TextBox11.Text = "Proveedores: " + vbNewLine
             While dr.Read
                 Me.TextBox11.Text = Me.TextBox11.Text + (RTrim(CStr(dr.Item("NUMPROVEEDOR"))) + " " + RTrim(CStr(dr.Item("APELLIDO"))) + " / " & dr.Item("NUMEROTOL")) & " - " & vbNewLine
                 cont = cont + 1
             End While
+            verificado = True
         Catch ex As Exception
             Throw New Exception(Err.Description)
         Finally
-            ' Runs even when reading fails, so a message is always shown.
-            If cont = 0 Then
+            ' Runs even when reading fails; a failed read shows no message and keeps exports
+            ' blocked.
+            If dr IsNot Nothing Then dr.Close()
+            If Not verificado Then
+                cont = cont + 1
+            ElseIf cont = 0 Then
                 Mensaje("Registros verificados... No existen duplicaciones... ", Nothing)
             Else
                 ' Halves the row count, treating each duplication as a pair of rows. An odd count
@@ -234,16 +240,21 @@ Partial Public Class GenerarPagoSubAgentes
 
     Sub verificaDuplicadosClientes()
         Dim dr As SqlDataReader = funcion.VerificaDuplicadosClientes(EmpCodigo)
+        Dim verificado As Boolean = False
         Try
             TextBox11.Text = TextBox11.Text + vbNewLine + "Clientes: "
             While dr.Read
                 Me.TextBox11.Text = Me.TextBox11.Text + (RTrim(CStr(dr.Item("NUMCLIENTE"))) + " " + RTrim(CStr(dr.Item("APELLIDO"))) + " / " & dr.Item("PROVEEDOR")) & " - " & vbNewLine
                 cont = cont + 1
             End While
+            verificado = True
         Catch ex As Exception
             Throw New Exception(Err.Description)
         Finally
-            If cont = 0 Then
+            If dr IsNot Nothing Then dr.Close()
+            If Not verificado Then
+                cont = cont + 1
+            ElseIf cont = 0 Then
                 Mensaje("Registros verificados... No existen duplicaciones... ", Nothing)
             Else
                 Dim cont2 As Decimal = cont / 2
@@ -528,9 +539,9 @@ Partial Public Class GenerarPagoSubAgentes
 
 
             dtBanco = informe.infRangoComisionSubAgenteITAUdt(condicion, condicioncompra, condicioncobro)
-            ' Month and day are not zero-padded, so with a four-digit year the reference is 6 to 8
-            ' digits long.
-            ref = Str(Now.Year).Trim + Str(Now.Month).Trim + Str(Now.Day).Trim
+            ' Month and day are zero-padded, so with a four-digit year the reference is 8 digits
+            ' long.
+            ref = Str(Now.Year).Trim + Now.Month.ToString("00") + Now.Day.ToString("00")
 
             totalbuto = 0
 
@@ -638,8 +649,10 @@ Partial Public Class GenerarPagoSubAgentes
         ArmarCondicion()
 
         Dim fechaarc As Date
-        ' Converting FechaCadena to Date requires a parseable date in Fecha2.
-        fechaarc = Fecha2.FechaCadena
+        ' FechaCadena is converted to Date only when Fecha2 holds a date.
+        If Fecha2.FechaCadena <> "" Then
+            fechaarc = Fecha2.FechaCadena
+        End If
 
         Dim rpt As New FolderBrowserDialog
         Dim carpeta As String
@@ -751,7 +764,9 @@ Partial Public Class GenerarPagoSubAgentes
             End If
         Catch ex As Exception
         Finally
-            dtCotiza.Dispose()
+            If dtCotiza IsNot Nothing Then
+                dtCotiza.Dispose()
+            End If
         End Try
     End Sub
 
@@ -782,7 +797,9 @@ Partial Public Class GenerarPagoSubAgentes
         ArmarCondicion()
 
         Dim fechaarc As Date
-        fechaarc = Fecha2.FechaCadena
+        If Fecha2.FechaCadena <> "" Then
+            fechaarc = Fecha2.FechaCadena
+        End If
 
         Dim rpt As New FolderBrowserDialog
         Dim carpeta As String
