@@ -171,8 +171,8 @@ Partial Public Class GenerarReposicionAutomatica
     End Sub
 
     ''' <summary>
-    ''' Resets the screen for a new order. Setting FlatRadioButton1 fires its CheckedChanged
-    ''' handler, which clears the computed tables.
+    ''' Resets the screen for a new order. The computed tables are cleared here, as setting
+    ''' FlatRadioButton1 fires its CheckedChanged handler only when the option changes.
     ''' </summary>
     Private Sub Limpiar()
 
@@ -197,6 +197,8 @@ Partial Public Class GenerarReposicionAutomatica
         Me.TxtMoneda2.Text = ""
 
         Call DecimalCotizacion()
+        detTransferencias.Rows.Clear()
+        detTransferenciasCopy.Rows.Clear()
         Me.FlatRadioButton1.Checked = True
 
 
@@ -1185,6 +1187,9 @@ Partial Public Class GenerarReposicionAutomatica
                 ' a different order, so the sum is the same.
                 Call MakeTotales()
             Catch ex As Exception
+                detTransferencias.Rows.Clear()
+                detTransferenciasCopy.Rows.Clear()
+                MsgBox("No se pudo procesar. Verifique!!! " & ex.Message)
             End Try
         Else
             MsgBox("No se pudo procesar. Verifique!!!")
@@ -1215,14 +1220,14 @@ Partial Public Class GenerarReposicionAutomatica
 
         Try
 
-            ' Starting values that stay in place when the rate query throws.
+            ' Starting values. They are cleared again when the rate query throws.
             Me.TxtMoneda1.Text = "1"
             Me.TxtMoneda2.Text = "1400"
 
             Call DecimalCotizacion()
 
             Dim dt As New DataSet
-            dt = funcion.Moneda_Cotizacion(EmpCodigo, 1, Fecha1.FechaCadena)
+            dt = funcion.Moneda_Cotizacion(EmpCodigo, 1, Fecha2.FechaCadena)
 
             Me.TxtMoneda1.DataBindings.Clear()
             Me.TxtMoneda2.DataBindings.Clear()
@@ -1240,12 +1245,13 @@ Partial Public Class GenerarReposicionAutomatica
 
 
         Catch
-
+            Me.TxtMoneda1.TextoSQL("")
+            Me.TxtMoneda2.TextoSQL("")
         Finally
             ' Runs even after an exception. It warns when either box ended up empty, as when the
             ' day's rate is missing.
             If Me.TxtMoneda1.Text.Length = 0 Or Me.TxtMoneda2.Text.Length = 0 Then
-                Dim msg As String = "No existe una cotización cargada para la fecha " + Fecha1.FechaCadena + " , por favor ingrese una"
+                Dim msg As String = "No existe una cotización cargada para la fecha " + Fecha2.FechaCadena + " , por favor ingrese una"
                 Mensaje(msg)
             End If
         End Try
@@ -1662,7 +1668,7 @@ Partial Public Class GenerarReposicionAutomatica
                                 ' The lot covers what is still needed, so one line takes it all.
                                 If SaldoAdr >= Cantidad Then
 
-                                    SaldoOrd = CType(detTransferencias.Rows(k).Item("SALDO"), String)
+                                    SaldoOrd = CType(detTransferenciasCopy.Rows(k).Item("SALDO"), String)
 
                                     CodSucursalRep = CType(detTransferenciasCopy.Rows(k).Item("CODSUCURSAL"), String)
                                     SucursalRep = CType(detTransferenciasCopy.Rows(k).Item("SUCURSAL"), String)
@@ -1696,7 +1702,7 @@ Partial Public Class GenerarReposicionAutomatica
                                     TxtMoneda2.Text = SaldoAdr
                                     TxtMoneda2.TextoSQL(TxtMoneda2.Text)
                                     CantidadRep = TxtMoneda2.Text
-                                    TxtMoneda2.Text = CType(detTransferencias.Rows(k).Item("SALDO"), String)
+                                    TxtMoneda2.Text = CType(detTransferenciasCopy.Rows(k).Item("SALDO"), String)
                                     TxtMoneda2.TextoSQL(TxtMoneda2.Text)
                                     SaldoRep = TxtMoneda2.Text
                                     CostoUltimoRep = CType(detTransferenciasCopy.Rows(k).Item("COSTOULTIMO"), String)
@@ -1904,6 +1910,11 @@ Partial Public Class GenerarReposicionAutomatica
                             End If
                         End If
                     Next
+                    If Cant_Asignado <> CType(dtEnvioRepDet.Rows(Row).Item("CANTIDAD"), Decimal) Then
+                        MsgBox("no se pudo generar el envio")
+                        BanEnvioDet = 1
+                        Exit Sub
+                    End If
                 Else
                     MsgBox("Error al traer cantidades del deposito")
                     BanEnvioDet = 1
@@ -2022,6 +2033,8 @@ Partial Public Class GenerarReposicionAutomatica
                     Me.TextBox4.Focus()
                 Else
                     MsgBox("Error en generar las transferencias Automaticas")
+                    funcion.EjecutarConParametros("DELETE ENVIOREPOSICION WHERE CODENVIOREPOSICION = @ENVIO AND CODREPOSICION = @REPOSICION", "@ENVIO", EnvioReposicion, "@REPOSICION", CLng(Me.TextBox4.Tag))
+                    funcion.EjecutarConParametros("DELETE ENVIOREPOSICIONCAB WHERE CODENVIOREPOSICION = @ENVIO AND CODREPOSICION = @REPOSICION", "@ENVIO", EnvioReposicion, "@REPOSICION", CLng(Me.TextBox4.Tag))
                 End If
 
             Else
