@@ -82,10 +82,10 @@ Partial Public Class GenerarTransferencias
                     End If
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "AnularVentaColor1" Then
-                    Me.TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "AnularVentaColor2" Then
-                    Me.BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next nodo
@@ -142,6 +142,7 @@ Partial Public Class GenerarTransferencias
 
     Sub Limpiar()
         ' The branch fields are filled by the CheckedChanged handler, not here.
+        If FlatRadioButton1.Checked Then FlatRadioButton_CheckedChanged(Nothing, Nothing)
         FlatRadioButton1.Checked = True
         TxtConta1.SetText("1011001001")
         ' Runs the account validation so that Tag and Label23 match the default account.
