@@ -240,8 +240,8 @@ Partial Public Class GenerarTxTBalanza
                 Mensaje(Fecha1.Mensaje, Nothing)
             End If
             If kAscii = 13 Then Fecha2.Focus()
-            If kAscii = 0 Then e.Handled = True
         End If
+        If kAscii = 0 Then e.Handled = True
     End Sub
     Private Sub Fecha2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Fecha2.KeyPress
         Dim kAscii As Short
@@ -253,8 +253,8 @@ Partial Public Class GenerarTxTBalanza
                 Mensaje(Fecha2.Mensaje, Nothing)
             End If
             If kAscii = 13 Then cmdProcesar.Focus()
-            If kAscii = 0 Then e.Handled = True
         End If
+        If kAscii = 0 Then e.Handled = True
     End Sub
 
     Private Sub FlatTextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles FlatTextBox1.KeyDown
@@ -309,10 +309,8 @@ Partial Public Class GenerarTxTBalanza
         Me.Close()
     End Sub
     Private Sub cmdProcesar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdProcesar.Click
-        ' Procesar runs on its own thread, so the click returns at once and every further click
-        ' starts another run.
-        Dim th As New Threading.Thread(AddressOf Procesar)
-        th.Start()
+        ' Procesar runs on the UI thread, so the click returns when the run has finished.
+        Procesar()
     End Sub
 
     Private Sub FlatTextBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles FlatTextBox1.LostFocus
@@ -423,10 +421,8 @@ Partial Public Class GenerarTxTBalanza
         End If
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' ProcesarHtml runs on its own thread, so the click returns at once and every further
-        ' click starts another run.
-        Dim th As New Threading.Thread(AddressOf ProcesarHtml)
-        th.Start()
+        ' ProcesarHtml runs on the UI thread, so the click returns when the run has finished.
+        ProcesarHtml()
     End Sub
 #End Region
 End Class
