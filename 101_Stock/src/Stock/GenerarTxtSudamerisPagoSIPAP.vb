@@ -58,7 +58,7 @@ Partial Public Class GenerarTxtSudamerisPagoSIPAP
     Private Sub ColorChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         'Refresh the form body
         Me.Refresh()
-        ' The colour is kept by name so that Color.FromName can restore it when the form loads.
+        ' The colour is kept by name, or as ARGB hex when it has no name, so it can be restored when the form loads.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -114,11 +114,11 @@ Partial Public Class GenerarTxtSudamerisPagoSIPAP
                 End If
 
                 If NodoAdjunto.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    Me.TopLeftColor.Color = Color.FromName(CType(NodoAdjunto.Attributes.GetNamedItem("value").Value.ToString, String))
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(CType(NodoAdjunto.Attributes.GetNamedItem("value").Value.ToString, String))
                 End If
 
                 If NodoAdjunto.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    Me.BottomRightColor.Color = Color.FromName(CType(NodoAdjunto.Attributes.GetNamedItem("value").Value.ToString, String))
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(CType(NodoAdjunto.Attributes.GetNamedItem("value").Value.ToString, String))
                 End If
 
             End If
@@ -263,6 +263,8 @@ Partial Public Class GenerarTxtSudamerisPagoSIPAP
         hoja1.Cells(filaarchivo, 4) = "Firma Autorizada"
         hoja1.Application.Visible = False
         hoja1.SaveAs(fileName & "\" & "Excel Sudameris " & referencia)
+        libro1.Close()
+        excel1.Quit()
     End Sub
     Private Sub ArmarCondicion()
         condicion = ""
@@ -311,7 +313,7 @@ Partial Public Class GenerarTxtSudamerisPagoSIPAP
         End If
         ArmarCondicion()
         Dim fhasta As Date
-        fhasta = Fecha2.FechaCadena
+        If Fecha2.FechaCadena <> "" Then fhasta = Fecha2.FechaCadena
 
         Dim ruta As String
         Dim bdd As New FolderBrowserDialog
