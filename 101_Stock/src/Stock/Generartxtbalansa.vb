@@ -132,13 +132,15 @@ Partial Public Class Generartxtbalansa
         strMensaje = "Proceso Realizado Correctamente"
         condiciones = ""
         Me.Enabled = False
-        ' The form is re-enabled and the message shown only when the export returns True; on False
-        ' the form stays disabled and nothing is reported.
+        ' The form is re-enabled on both outcomes; the message is shown only when the export
+        ' returns True, as on False the export has already reported its error.
         If sentProductos.ExportarCodigotxt(FlatTextBox1.Text, EmpCodigo, "", "") Then
             Me.Enabled = True
 
             MsgBox(strMensaje, MsgBoxStyle.Information, "Exportar Datos para la Balanza")
 
+        Else
+            Me.Enabled = True
         End If
     End Sub
     Private Sub FlatTextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles FlatTextBox1.KeyPress
@@ -172,8 +174,8 @@ Partial Public Class Generartxtbalansa
             If KeyAscii = 13 Then
                 Fecha2.Focus()
             End If
-            If KeyAscii = 0 Then e.Handled = True
         End If
+        If KeyAscii = 0 Then e.Handled = True
     End Sub
     Private Sub Fecha2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Fecha2.KeyPress
         Dim KeyAscii As Short = Asc(e.KeyChar)
@@ -186,8 +188,8 @@ Partial Public Class Generartxtbalansa
             If KeyAscii = 13 Then
                 cmdProcesar.Focus()
             End If
-            If KeyAscii = 0 Then e.Handled = True
         End If
+        If KeyAscii = 0 Then e.Handled = True
     End Sub
     Private Sub FlatTextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles FlatTextBox1.KeyDown
         ' Up and Down cycle through FlatTextBox1, Fecha1 and Fecha2 in a loop.
@@ -241,10 +243,9 @@ Partial Public Class Generartxtbalansa
 
 
     Private Sub cmdProcesar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdProcesar.Click
-        ' Each click starts its own thread running Procesar, so the export does not block the
-        ' form; the form is only disabled once Procesar passes the folder check.
-        Dim thrStockAlmacenes As New Thread(AddressOf Procesar)
-        thrStockAlmacenes.Start()
+        ' Procesar runs on the UI thread, so the click returns when the run has finished; the form
+        ' is only disabled once Procesar passes the folder check.
+        Procesar()
 
     End Sub
 
