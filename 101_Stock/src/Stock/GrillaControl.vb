@@ -228,14 +228,14 @@ Partial Public Class GrillaControl
         If PrimerasPalabras <> "" Then
             PrimeraLetra = PrimerasPalabras.Trim()(0)
             If PrimeraLetra.Trim().ToUpper() = "D" Then
-                opDescripcion.Checked = True
                 ' The text is set before the radio button is checked where that matters. Checking
                 ' a button that is not already selected triggers a load with whatever text is
                 ' present.
                 TxtBuscar.Text = PrimerasPalabras.Substring(2)
+                opDescripcion.Checked = True
             ElseIf PrimeraLetra.Trim().ToUpper() = "C" Then
-                opCodigo.Checked = True
                 TxtBuscar.Text = PrimerasPalabras.Substring(2)
+                opCodigo.Checked = True
             End If
         End If
 
@@ -619,6 +619,7 @@ Partial Public Class GrillaControl
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Replaces the loaded rows with only the ticked ones before closing.
         Me.dtResultado = CargarSeleccionados()
+        encontrado = True
         Me.Close()
     End Sub
 
