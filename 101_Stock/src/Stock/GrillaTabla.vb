@@ -113,7 +113,7 @@ Public Class GrillaTabla
         col7.Visible = True
 
         ' This order is the display order; every column is frozen, so none scroll horizontally.
-        Me.Columns.AddRange(col1, col2, col3, col4, col5, col6, col7)
+        Me.Columns.AddRange(col0, col1, col2, col3, col4, col5, col6, col7)
 
     End Sub
 
