@@ -66,10 +66,12 @@ Partial Public Class Habitacion
                 If NodoAMostrar.Attributes.GetNamedItem("key").Value = Me.Name.ToString() & "Color1" Then
                     ' Color.FromName does not fail on an unknown name; it returns a color whose
                     ' ARGB value is zero.
-                    Me.TopLeftColor.Color = Color.FromName(NodoAMostrar.Attributes.GetNamedItem("value").Value.ToString())
+                    Color1 = NodoAMostrar.Attributes.GetNamedItem("value").Value.ToString()
+                    Me.TopLeftColor.Color = Color.FromName(Color1)
                 End If
                 If NodoAMostrar.Attributes.GetNamedItem("key").Value = Me.Name.ToString() & "Color2" Then
-                    Me.BottomRightColor.Color = Color.FromName(NodoAMostrar.Attributes.GetNamedItem("value").Value.ToString())
+                    Color2 = NodoAMostrar.Attributes.GetNamedItem("value").Value.ToString()
+                    Me.BottomRightColor.Color = Color.FromName(Color2)
                 End If
             End If
         Next
@@ -396,15 +398,14 @@ Partial Public Class Habitacion
             TextBox1.ReadOnly = False
             HabilitarBotones()
             cmdNuevo.Focus()
-            ' Set before the branch below so the VerificarDatos call there reloads the list,
-            ' including the new room.
-            CargarDatos = True
 
             ' After a modify, the edited values stay on screen and only the caption is reset.
             ' After an insert, the list is reloaded and the last row is shown.
             If cmdGrabar.Text = "&Grabar Mod." Then
                 cmdGrabar.Text = "&Grabar"
             Else
+                ' Set so the VerificarDatos call below reloads the list, including the new room.
+                CargarDatos = True
                 Limpiar()
                 VerificarDatos()
                 ' Moves to the last row of the reloaded list before binding.
@@ -421,13 +422,13 @@ Partial Public Class Habitacion
         TextBox1.ReadOnly = False
         HabilitarBotones()
         cmdNuevo.Focus()
-        CargarDatos = True
 
         ' In modify mode the edited values stay visible until the next navigation reloads the room
         ' from the list.
         If cmdGrabar.Text = "&Grabar Mod." Then
             cmdGrabar.Text = "&Grabar"
         Else
+            CargarDatos = True
             Limpiar()
             VerificarDatos()
         End If
