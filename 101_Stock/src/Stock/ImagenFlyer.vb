@@ -320,7 +320,6 @@ Sale:
     ''' </summary>
     Public Sub Limpiar()
         direccionImagen = ""
-        direccionTemporal = ""
 
         TextBox1.Text = ""
         TextBox2.Text = ""
@@ -337,6 +336,7 @@ Sale:
             File.Delete(direccionTemporal)
         Catch ex As Exception
         End Try
+        direccionTemporal = ""
 
         Campo_clave_tablas = 0
 
