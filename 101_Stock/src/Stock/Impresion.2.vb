@@ -115,7 +115,7 @@ Public Class Impresion
             Dim result As Integer = MsgBox("¿Desea cancelar la carga y Salir?", MsgBoxStyle.YesNo + _
             MsgBoxStyle.Question, "Impresión de Código de Barra")
             If result = 6 Then
-                End
+                Me.Close()
             Else
                 Exit Sub
             End If
@@ -227,6 +227,7 @@ Public Class Impresion
                     reporte.PrintOptions.PrinterName = PrintDialog1.PrinterSettings.PrinterName
                     reporte.PrintToPrinter(1, False, 0, 0)
                 End If
+                reporte.Close() : reporte.Dispose()
             End If
 
             If RadioButton2.Checked Then
@@ -244,6 +245,7 @@ Public Class Impresion
                     reporte.PrintOptions.PrinterName = PrintDialog1.PrinterSettings.PrinterName
                     reporte.PrintToPrinter(1, False, 0, 0)
                 End If
+                reporte.Close() : reporte.Dispose()
             End If
 
             If RadioButton3.Checked Then
@@ -261,6 +263,7 @@ Public Class Impresion
                     reporte.PrintOptions.PrinterName = PrintDialog1.PrinterSettings.PrinterName
                     reporte.PrintToPrinter(1, False, 0, 0)
                 End If
+                reporte.Close() : reporte.Dispose()
             End If
         End If
 
