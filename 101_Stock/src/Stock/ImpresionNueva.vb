@@ -952,6 +952,7 @@ Partial Public Class ImpresionNueva
         Dim hFile As New IntPtr(hPort)
         Dim myFileStr As New FileStream(hFile, FileAccess.Write, False)
         Dim myStrWriter As New StreamWriter(myFileStr)
+        Try
         If detDetalle.Rows.Count > 0 Then
             Dim o As Long
             Dim i As Long
@@ -1077,10 +1078,10 @@ Partial Public Class ImpresionNueva
                         TxtMoneda1.TextoSQL(CStr(PrecioProducto))
 
                         myStrWriter.Write(TxtMoneda1.Text)
+                        myStrWriter.Write(Chr(34))
+                        myStrWriter.Write(Chr(13))
+                        myStrWriter.Write(Chr(10))
                     End If
-                    myStrWriter.Write(Chr(34))
-                    myStrWriter.Write(Chr(13))
-                    myStrWriter.Write(Chr(10))
                     myStrWriter.WriteLine("P1")
 
                 Next
@@ -1088,9 +1089,11 @@ Partial Public Class ImpresionNueva
             Next
         End If
         myStrWriter.Flush()
+        Finally
         myStrWriter.Close()
         myFileStr.Close()
         retval = CloseHandle(hPort)
+        End Try
     End Sub
 
 
