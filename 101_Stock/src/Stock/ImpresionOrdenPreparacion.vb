@@ -35,6 +35,7 @@ Partial Public Class ImpresionOrdenPreparacion
     Private iniciovigencia As String
     Private HabTimbrado As String
     Private finvigencia As String
+    Private datosEmpresaOk As Boolean
 
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
@@ -377,6 +378,7 @@ Partial Public Class ImpresionOrdenPreparacion
             If dlgMensaje.DialogResult = Windows.Forms.DialogResult.Yes Then
                 '----------------------------- DETERMINA LA IMPRESORA DE LA MAQUINA
                 nomImpresora = ""
+                Dim errImpresora As String = ""
                 'Buscamos la impresora de la máquina
                 If nomImpresora = "" Then
                     Try
@@ -385,20 +387,24 @@ Partial Public Class ImpresionOrdenPreparacion
                             While dr.Read
                                 nomImpresora = dr("impresora")
                             End While
-                        Catch
+                        Catch exLectura As Exception
+                            errImpresora = exLectura.Message
                         Finally
                             dr.Close()
                         End Try
-                    Catch
+                    Catch ex As Exception
+                        errImpresora = ex.Message
                     End Try
                 End If
                 '-------- RI VERIFICO SI ENCONTRÓ ALGUNA
-                If nomImpresora = "" Then
+                If errImpresora <> "" Then
+                    Mensaje(errImpresora)
+                ElseIf nomImpresora = "" Then
                     Mensaje("No ha seleccionado una impresora")
                 Else
                     'Buscamos los datos de la Empresa para ir a imprimir
                     traerdatosempresa()
-                    ImpEntrega2(nomImpresora)
+                    If datosEmpresaOk Then ImpEntrega2(nomImpresora)
                 End If
             End If
             dlgMensaje.Dispose()
@@ -449,7 +455,7 @@ Partial Public Class ImpresionOrdenPreparacion
                         End Try
                     Catch
                     End Try
-                    ImpEntrega2(nomImpresora)
+                    If datosEmpresaOk Then ImpEntrega2(nomImpresora)
                 End If
             End If
             dlgMensaje.Dispose()
@@ -457,6 +463,7 @@ Partial Public Class ImpresionOrdenPreparacion
         End If
     End Sub
     Public Sub traerdatosempresa()
+        datosEmpresaOk = True
         Try
             'Buscamos los datos de la MATRIZ PARA EL TIMBRADO DE COMPROBANTES
             Dim CodComprobante As Integer = CInt(sentFuncion.Validar_Tabla("CODCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, CStr(EmpCodigo), True))
@@ -465,6 +472,8 @@ Partial Public Class ImpresionOrdenPreparacion
                 TextBox3.Tag = 0
                 TextBox3.Text = ""
                 TextBox3.Focus()
+                datosEmpresaOk = False
+                Exit Sub
             End If
             dr = sentdetpc.Ultimo(CodComprobante, IpMaquina2, EmpCodigo, SucCodigo)
             Try
@@ -487,7 +496,7 @@ Partial Public Class ImpresionOrdenPreparacion
         Dim sentFnc As New Funcion.Sistema
         Dim sentReporte As New SentInformes.Informes
         Dim objReporteCrystal As New impNotaRemisionAutoimpresor
-        Dim codVentaEntrega As Integer = CInt(sentFuncion.Validar_Tabla("CODVENTA", "VENTASENTREGA", "NUMREMISION", TextBox4.Text, CStr(EmpCodigo) & "AND CAST(FECHAENTREGA AS DATE)='" & TextBox5.Text.Trim & "' AND CODCOMPROBANTE = " & TextBox3.Tag & "  ", True))
+        Dim codVentaEntrega As Integer = CInt(sentFuncion.Validar_Tabla("CODVENTA", "VENTASENTREGA", "NUMREMISION", TextBox4.Text, CStr(EmpCodigo) & "AND CAST(FECHAENTREGA AS DATE)='" & TextBox5.Text.Trim.Replace("'", "''") & "' AND CODCOMPROBANTE = " & TextBox3.Tag & "  ", True))
         Dim aux As Integer
         aux = 1
         Do While aux <= 3
@@ -509,6 +518,8 @@ Partial Public Class ImpresionOrdenPreparacion
             objReporteCrystal.PrintToPrinter(1, False, 0, 0)
             aux = aux + 1
         Loop
+        objReporteCrystal.Close()
+        objReporteCrystal.Dispose()
     End Sub
 
     Public Sub ImpEntrega(ByVal nomImpresora As String)
