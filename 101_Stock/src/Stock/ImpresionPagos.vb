@@ -176,6 +176,7 @@ Partial Public Class ImpresionPagos
 
         Fecha1.ResetText()
         Fecha2.ResetText()
+        dtDetalle.Rows.Clear()
         dgDetalle.Visible = False
         ' FlatCheckBox1 is hidden, but Limpiar still resets it to checked.
         FlatCheckBox1.Checked = True
@@ -419,6 +420,7 @@ Partial Public Class ImpresionPagos
                     ' compares as "", so the first row always passes.
                     If pc <> compaCodventa Then
                         ImprimirComprobanteElectronico(pc, comprobanteFactura)
+                        If Me.TextBox46.Text = "" Then Exit For
                         compaCodventa = pc
                     End If
                 Next
@@ -433,6 +435,7 @@ Partial Public Class ImpresionPagos
                     comprobanteFactura = sentFuncion.Descripcion_Tabla("CODCOMPROBANTE", "VENTAS", "CODVENTA", compaCodventa1, EmpCodigo)
                     If compaCodventa1 <> compaCodventaAuto Then
                         ImprimirAutoComprobante(compaCodventa1, comprobanteFactura)
+                        If Me.TextBox46.Text = "" Then Exit For
                         compaCodventaAuto = compaCodventa1
                     End If
                 Next
@@ -455,7 +458,7 @@ Partial Public Class ImpresionPagos
         End If
         If Me.TextBox46.Text = "" Then
             Principal.Mensaje("No ha Seleccionado directorio para exportar")
-            ' This leaves only BuscarDireccion; callers carry on after it returns.
+            ' This leaves only BuscarDireccion; callers check the box after it returns.
             Exit Sub
         End If
     End Sub
@@ -464,6 +467,7 @@ Partial Public Class ImpresionPagos
         ' The folder is asked for only while the box is empty. The first choice is reused for
         ' every later invoice until Limpiar clears TextBox46.
         If Me.TextBox46.Text = "" Then Call Me.BuscarDireccion()
+        If Me.TextBox46.Text = "" Then Exit Sub
 
         Principal.Mensaje("Exportando formato Factura")
         sino = ""
@@ -502,6 +506,7 @@ Partial Public Class ImpresionPagos
     Private Sub ImprimirComprobanteElectronico(ByVal codVenta As String, ByVal codComprobante As String)
 
         If Me.TextBox46.Text = "" Then Call Me.BuscarDireccion()
+        If Me.TextBox46.Text = "" Then Exit Sub
 
         Principal.Mensaje("Exportando formato Factura Electronica")
         sino = ""
@@ -589,6 +594,8 @@ Partial Public Class ImpresionPagos
         nombreArchivo = nombreArchivo.Substring(0, nombreArchivo.Length - 1)
         rutaArchivoPDF = nombreArchivo & ".pdf"
         rutaArchivoTXT = sentFuncion.ExportToPDF(rptdoc, rutaArchivoPDF, TextBox46.Text)
+        rptdoc.Close()
+        rptdoc.Dispose()
         Principal.Mensaje("Exportación finalizada")
     End Sub
     Public Sub ImprimirComprobanteDE(ByVal nomImpresora As String, ByVal codVenta As String)
@@ -640,6 +647,8 @@ Partial Public Class ImpresionPagos
         ' The XML goes out before the PDF. Both files share one base name in the chosen folder.
         retornoexportxml = sentFuncion.ExportXMLToFile(contenidoXml, rutaArchivoXML, TextBox46.Text)
         retornoexportpdf = sentFuncion.ExportToPDF(rptdoc, rutaArchivoPDF, TextBox46.Text)
+        rptdoc.Close()
+        rptdoc.Dispose()
         Principal.Mensaje("Exportación finalizada")
 
     End Sub
