@@ -80,10 +80,10 @@ Partial Public Class InfFechaInventario
 
                 End If
                 If Nodito.Attributes.GetNamedItem("key").Value = "MadreColor1" Then
-                    Me.TopLeftColor.Color = Color.FromName(Nodito.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(Nodito.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If Nodito.Attributes.GetNamedItem("key").Value = "MadreColor2" Then
-                    Me.BottomRightColor.Color = Color.FromName(Nodito.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(Nodito.Attributes.GetNamedItem("value").Value.ToString)
 
                 End If
             End If
@@ -409,7 +409,7 @@ Partial Public Class InfFechaInventario
                 Fecha1.Focus()
                 e.Handled = True
             Case Is = Keys.Down
-                TextBox1.Focus()
+                TextBox9.Focus()
                 e.Handled = True
         End Select
     End Sub
@@ -641,7 +641,7 @@ Partial Public Class InfFechaInventario
     Private Sub Fecha1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Fecha1.KeyDown
         Select Case e.KeyCode
             Case Is = Keys.Up
-                TextBox2.Focus()
+                TxtConta2.Focus()
                 e.Handled = True
             Case Is = Keys.Down
                 Fecha2.Focus()
