@@ -450,7 +450,7 @@ Partial Public Class InfProcesoFechaInventario
                 Fecha1.Focus()
                 e.Handled = True
             Case Keys.Down
-                TextBox1.Focus()
+                TextBox9.Focus()
                 e.Handled = True
         End Select
     End Sub
@@ -704,7 +704,7 @@ Partial Public Class InfProcesoFechaInventario
     Private Sub Fecha1_KeyDown(sender As Object, e As KeyEventArgs) Handles Fecha1.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                TextBox2.Focus()
+                TxtConta2.Focus()
                 e.Handled = True
             Case Keys.Down
                 Fecha2.Focus()
