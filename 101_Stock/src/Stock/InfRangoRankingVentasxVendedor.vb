@@ -6,6 +6,8 @@ Partial Public Class InfRangoRankingVentasxVendedor
     Private Sub Limpiar()
         TextBox1.Text = ""
         TextBox2.Text = ""
+        TextBox3.Text = ""
+        TextBox4.Text = ""
         Fecha1.Text = ""
         Fecha2.Text = ""
         Label5.Text = ""
