@@ -342,7 +342,7 @@ Partial Public Class InfRop
       ' Range checks run only when both sides are filled; a single side is an open-ended range and
       ' always passes.
       If Me.TextBox1.Text.Length <> 0 And Me.TextBox2.Text.Length <> 0 Then
-         If Me.TextBox2.Text < Me.TextBox1.Text Then
+         If Me.TextBox1.Text < Me.TextBox2.Text Then
             Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
             Me.TextBox2.Focus()
             Return False
