@@ -246,9 +246,10 @@ Partial Public Class IngresoPTerminado
         ' the marker makes the second check pass in this same call, which clears the entry fields
         ' for the next installment.
         If textfocus2.Text = "linea" Then
-            agregarNuevaCuota()
-            textfocus2.Text = "agregarcuotas()"
-            textfocus2.Focus()
+            If agregarNuevaCuota() Then
+                textfocus2.Text = "agregarcuotas()"
+                textfocus2.Focus()
+            End If
         End If
         If textfocus2.Text = "agregarcuotas()" Then
             agregarcuotas()
@@ -273,7 +274,7 @@ Partial Public Class IngresoPTerminado
         ''-------detalle paganza
         Dim cuotapa As Long
         Dim importepa As Decimal
-        cuotapa = TxtMoneda16.Text
+        cuotapa = Val(TxtMoneda16.Text)
         importepa = TxtMoneda13.Text
         ' The table is added to the data set only once, because adding it to the same data set
         ' again throws.
@@ -360,6 +361,11 @@ Partial Public Class IngresoPTerminado
             TxtMoneda16.Focus()
             Exit Function
         End If
+        If EstadoDetalle2 = 2 And TxtMoneda16.Text.Length = 0 Then
+            Mensaje("Ingrese numero de Cuota")
+            TxtMoneda16.Focus()
+            Exit Function
+        End If
         If TextBox25.Text.Length = 0 Then
             Mensaje("Ingrese Fecha de Vencimiento")
             TextBox25.Focus()
@@ -370,6 +376,7 @@ Partial Public Class IngresoPTerminado
         Call MakeDataStylePaganza()
         DgCuotas.DataSource = myDataSet2.tables("detPaganza")
         Call MakeTotalesPaganzas()
+        Return True
     End Function
     Private Function GeneraCuotas()
         myDataSet2 = New DataSet
