@@ -96,6 +96,7 @@ Partial Public Class IngresoPTerminado
 
     End Sub
     Private Sub tipogastodetPredeterminado()
+        Dim fallo As Boolean = False
         Try
             Dim tipogasto As New DataSet
             tipogasto = sentFuncion.Predeterminado("CODTIPOGASTODET", "NUMTIPOGASTODET", "DESTIPOGASTODET", "TIPOGASTODET", EmpCodigo, "PREDETERMINADO")
@@ -103,10 +104,11 @@ Partial Public Class IngresoPTerminado
             TextBox14.DataBindings.Add(New Binding("Text", tipogasto, "Table.NUMTIPOGASTODET"))
             TextBox14.DataBindings.Add(New Binding("Tag", tipogasto, "Table.CODTIPOGASTODET"))
 
-        Catch
-
+        Catch ex As Exception
+            fallo = True
+            Mensaje(ex.Message)
         Finally
-            If TextBox14.Text = "" Then
+            If Not fallo AndAlso TextBox14.Text = "" Then
                 Mensaje("No existe un tipo de gasto predeterminado, por favor ingrese uno")
             End If
         End Try
