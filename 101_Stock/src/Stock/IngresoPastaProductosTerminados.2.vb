@@ -281,6 +281,7 @@ salir:
         End If
         If ascii = 13 Then TextBox2.Focus()
         If ascii = 42 Then
+            e.Handled = True
             Buscar_Tabla("TIPOCOMPROBANTE", "DESCOMPROBANTE", "CODCOMPROBANTE", "NUMTIPOCOMPRO", "Buscar Comprabante", "", "", "", "", "", "", "", "", "", "", "", "", "", 0, "100")
             If Campo_clave_tablas = 0 Then Exit Sub
             TextBox3.Tag = Campo_clave_tablas
