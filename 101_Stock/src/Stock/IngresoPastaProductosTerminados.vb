@@ -572,9 +572,9 @@ Partial Public Class IngresoPastaProductosTerminados
             ds = funcion.Predeterminado("CODMONEDA", "NUMMONEDA", "DESMONEDA", "MONEDA", EmpCodigo, "PRIORIDAD")
             TextBox6.DataBindings.Clear()
             Label13.DataBindings.Clear()
-            Label13.DataBindings.Add(New Binding("Text", ds, "DESMONEDA"))
-            TextBox6.DataBindings.Add(New Binding("Text", ds, "NUMMONEDA"))
-            TextBox6.DataBindings.Add(New Binding("Tag", ds, "CODMONEDA"))
+            Label13.DataBindings.Add(New Binding("Text", ds, "Table.DESMONEDA"))
+            TextBox6.DataBindings.Add(New Binding("Text", ds, "Table.NUMMONEDA"))
+            TextBox6.DataBindings.Add(New Binding("Tag", ds, "Table.CODMONEDA"))
             TextBox6.DataBindings.Clear()
             ' The bind-then-clear pair copies the default currency into TextBox6 and Label13
             ' without keeping a link to the DataSet.
