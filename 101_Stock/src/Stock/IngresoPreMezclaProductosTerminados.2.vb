@@ -227,6 +227,7 @@ Partial Public Class IngresoPreMezclaProductosTerminados
                     TextBox3.Text = Campo_numero_tablas
                     Label20.Text = Campo_descripcion_tablas
                 End If
+                e.Handled = True
             End If
         End If
 
