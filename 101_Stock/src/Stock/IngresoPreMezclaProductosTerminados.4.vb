@@ -135,10 +135,10 @@ Partial Public Class IngresoPreMezclaProductosTerminados
         End If
 
         ' Orders are matched by the code in Tag, and an empty Tag reads as 0. While a line loaded
-        ' from the grid is being edited (EstadoDetalle = 2) the check is skipped, so that line's
+        ' from the grid is being edited (EstadoDetalle = 2) its own row is skipped, so that line's
         ' own order is not rejected. A duplicate clears all entry fields.
         For i = 0 To dtProduccion.Rows.Count - 1
-            If Val(TextBox11.Tag) = Val(dtProduccion.Rows(i).Item("CODORDEN")) And EstadoDetalle <> 2 Then
+            If Val(TextBox11.Tag) = Val(dtProduccion.Rows(i).Item("CODORDEN")) And Not (EstadoDetalle = 2 And i = Linea) Then
                 Mensaje("Esta orden ya fue ingresada", WinPopup1)
                 AgregarNuevaProduccion()
                 Exit Sub
@@ -251,8 +251,8 @@ Partial Public Class IngresoPreMezclaProductosTerminados
                 Ln = Linea
                 Linea = dgProduccion.CurrentRowIndex
                 dgProduccion.Select(Linea)
-                EstadoDetalle = 2
                 CargarLineaProduccion()
+                EstadoDetalle = 2
 
 
             Catch ex As Exception
