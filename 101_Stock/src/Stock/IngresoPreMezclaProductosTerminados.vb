@@ -64,7 +64,7 @@ Partial Public Class IngresoPreMezclaProductosTerminados
 
     ''' <summary>
     ''' Reads ElriVo.xml from the folder that holds the running assembly. Only "add" entries under
-    ''' configuration/Usuario with the keys MadreColor1 and MadreColor2 are used.
+    ''' configuration/Usuario with the keys named after the form plus Color1 and Color2 are used.
     ''' </summary>
     Private Sub Configuraciones()
 
@@ -81,10 +81,10 @@ Partial Public Class IngresoPreMezclaProductosTerminados
         Dim n As XmlNode
         For Each n In xmlDoc("configuration")("Usuario")
             If n.Name = "add" Then
-                If n.Attributes.GetNamedItem("key").Value = "MadreColor1" Then
+                If n.Attributes.GetNamedItem("key").Value = Me.Name.ToString() & "Color1" Then
                     TopLeftColor.Color = System.Drawing.Color.FromName(n.Attributes.GetNamedItem("value").Value.ToString())
                 End If
-                If n.Attributes.GetNamedItem("key").Value = "MadreColor2" Then
+                If n.Attributes.GetNamedItem("key").Value = Me.Name.ToString() & "Color2" Then
                     BottomRightColor.Color = System.Drawing.Color.FromName(n.Attributes.GetNamedItem("value").Value.ToString())
                 End If
             End If
