@@ -249,6 +249,7 @@ Partial Public Class IngresoProductoFabrica
                     TextBox3.Text = Campo_numero_tablas
                     Label20.Text = Campo_descripcion_tablas
                 End If
+                e.Handled = True
             End If
         End If
         If KeyAscii = 0 Then e.Handled = True
@@ -332,14 +333,14 @@ Partial Public Class IngresoProductoFabrica
                                  "INNER JOIN PRODUCTOS P ON OPD.CODPRODUCTO = P.CODPRODUCTO",
                                  "RTRIM(P.CODIGOBARRA) + ' - ' + RTRIM(P.DESPRODUCTO)", "OP.CODORDENPRODUCCION", "RTRIM(T.NUMTIPOCOMPRO) +' - '+ CAST(OP.NUMEROOP AS VARCHAR(9))",
                                  "Buscar Orden de Producción de Derivados",
-                                 "OP.CODPROVEEDOR = " + CStr(Val(TextBox2.Tag)) + " AND OP.CODEMPRESA = ", "", "", "CONVERT(VARCHAR(10), OP.FECHAOP, 103)", "Fecha", "OPD.CANTIDAD", "Cantidad", "(CASE WHEN (SELECT COUNT(*) FROM PRODUCCIONDERIVADOINGRESOPRODUCTODET PIPD WHERE PIPD.CODORDENPRODUCCION = OP.CODORDENPRODUCCION) > 0 THEN 'SI' ELSE 'NO' END)", "Ingresado",
+                                 "OP.CODPROVEEDOR = " + CStr(Val(TextBox2.Tag)) + " AND OP.CODEMPRESA = ", "", "", "CONVERT(VARCHAR(10), OP.FECHAOP, 103)", "Fecha", "OPD.CANTIDAD", "Cantidad", "(CASE WHEN (SELECT COUNT(*) FROM PRODUCCIONINGRESOPRODUCTODETFABRICA PIPD WHERE PIPD.CODORDENPRODUCCION = OP.CODORDENPRODUCCION) > 0 THEN 'SI' ELSE 'NO' END)", "Ingresado",
                                  "", "", "", "", 0, "100")
 
                     If Campo_clave_tablas <> 0 Then
-                        TextBox7.Tag = funcion.Validar_Tabla("CODCOMPROBANTE", "ORDENPRODUCCIONDERIVADO", "CODORDENPRODUCCION", Campo_clave_tablas, (EmpCodigo))
+                        TextBox7.Tag = funcion.Validar_Tabla("CODCOMPROBANTE", "ORDENPRODUCCIONFABRICA", "CODORDENPRODUCCION", Campo_clave_tablas, (EmpCodigo))
                         TextBox7.Text = funcion.Descripcion_Tabla("NUMTIPOCOMPRO", "TIPOCOMPROBANTE", "CODCOMPROBANTE", Val(TextBox7.Tag), EmpCodigo)
                         TextBox11.Tag = Campo_clave_tablas
-                        TextBox11.Text = funcion.Descripcion_Tabla("NUMEROOP", "ORDENPRODUCCIONDERIVADO", "CODORDENPRODUCCION", Campo_clave_tablas, EmpCodigo)
+                        TextBox11.Text = funcion.Descripcion_Tabla("NUMEROOP", "ORDENPRODUCCIONFABRICA", "CODORDENPRODUCCION", Campo_clave_tablas, EmpCodigo)
                     End If
                 Else
                     ' The Ingresado column shows SI when receipt detail rows already reference the
