@@ -10,7 +10,7 @@ Partial Public Class IngresoProductoFabrica
 
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged, TopLeftColor.ColorChanged
         Me.Refresh()
-        ' Colours are kept as names and read back with Color.FromName in Configuraciones.
+        ' Colours are kept as names and read back with Funcion.AColor in Configuraciones.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -61,10 +61,10 @@ Partial Public Class IngresoProductoFabrica
 
                 End If
                 If node.Attributes.GetNamedItem("key").Value = "IngresoProduccionFabricaColor1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If node.Attributes.GetNamedItem("key").Value = "IngresoProduccionFabricaColor2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -128,11 +128,17 @@ Partial Public Class IngresoProductoFabrica
         ' The code list is refetched only after Buscar set CargarDatos; otherwise navigation
         ' reuses the loaded list.
         If CargarDatos = True Then
+            Dim codigoActual As Double = Val(TextBox1.Text)
             dtCodigo.Rows.Clear()
-            ' A new table gets its own CurrencyManager starting at position 0. The move that
-            ' follows a reload is therefore applied from the first row, not from a record picked
-            ' in Buscar.
+            ' A new table gets its own CurrencyManager starting at position 0, so it is moved to
+            ' the record picked in Buscar before the navigation step is applied.
             dtCodigo = sentIngresoProductoFabrica.DsRecorrerCodigo(Principal.EmpCodigo)
+            For i As Integer = 0 To dtCodigo.Rows.Count - 1
+                If Val(dtCodigo.Rows(i)("CODINGRESOPROTER").ToString) = codigoActual Then
+                    Me.BindingContext(dtCodigo).Position = i
+                    Exit For
+                End If
+            Next
             AsignarDataBinds()
             CargarDatos = False
         End If
