@@ -228,6 +228,7 @@ Private Sub TextBox3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.
                     TextBox3.Text = Campo_numero_tablas
                     Label20.Text = Campo_descripcion_tablas
                 End If
+                e.Handled = True
             End If
         End If
         If KeyAscii = 0 Then e.Handled = True
