@@ -98,9 +98,11 @@ Partial Public Class Ingresos
         For Each nod In doc("configuration")("Usuario")
             If nod.Name = "add" Then
                 If nod.Attributes.GetNamedItem("key").Value = "IngresosColor1" Then
+                    Color1 = nod.Attributes.GetNamedItem("value").Value
                     TopLeftColor.Color = Color.FromName(nod.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nod.Attributes.GetNamedItem("key").Value = "IngresosColor2" Then
+                    Color2 = nod.Attributes.GetNamedItem("value").Value
                     BottomRightColor.Color = Color.FromName(nod.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
@@ -850,6 +852,7 @@ Partial Public Class Ingresos
             If IsDate(TextBox5.Text.Trim) = False Then
                 Mensaje("La fecha esta mal escrita")
                 SeleccionaTexto(TextBox5)
+                Exit Sub
             End If
         End If
         ' These are the same closing rules as in Grabar, but here they only warn and clear the
