@@ -352,7 +352,7 @@ Partial Public Class InutilizacionRangoComprobante
         If ascci = 42 Then
             ' The lookup is limited to electronic document types (ELECTRONICO = 1) of the current
             ' company.
-            Buscar_Tabla("TIPOCOMPROBANTE", "DESCOMPROBANTE", "CODCOMPROBANTE", "NUMTIPOCOMPRO", "Buscar Sucursal", "ELECTRONICO = " & 1 & " AND CODEMPRESA = ", "", "", "", "", "", "", "", "", "", "", "")
+            Buscar_Tabla("TIPOCOMPROBANTE", "DESCOMPROBANTE", "CODCOMPROBANTE", "NUMTIPOCOMPRO", "Buscar Tipo de Comprobante", "ELECTRONICO = " & 1 & " AND CODEMPRESA = ", "", "", "", "", "", "", "", "", "", "", "")
             If Campo_clave_tablas <> "0" Then
                 txtTipoComprobante.Tag = Campo_clave_tablas
                 txtTipoComprobante.Text = Campo_numero_tablas
@@ -526,6 +526,7 @@ Partial Public Class InutilizacionRangoComprobante
                 MsgBox("La inutilización del rango de comprobante fue aprobada por la SET", vbInformation)
                 Limpiar()
             Else
+                f.Dispose()
                 Exit Sub
             End If
         End If
