@@ -22,14 +22,14 @@ Partial Public Class Inventario
             If frmM.DialogResult = DialogResult.Yes Then
                 DeshabilitarBotones()
                 Me.cmdGrabar.Text = "&Grabar Mod."
+
+                ' Branch, GroupBox4 and CheckBox1 stay locked while editing. Grabar turns them back on
+                ' after a successful save.
+                TextBox2.Enabled = False
+                GroupBox4.Enabled = False
+                CheckBox1.Enabled = False
             End If
             frmM.Dispose()
-
-            ' Branch, GroupBox4 and CheckBox1 stay locked while editing. Grabar turns them back on
-            ' after a successful save.
-            TextBox2.Enabled = False
-            GroupBox4.Enabled = False
-            CheckBox1.Enabled = False
         End If
     End Sub
 
