@@ -63,10 +63,12 @@ Partial Public Class Inventario
                         nomImpresora = dr("impresora")
                     End While
                 Catch ex As Exception
+                    Mensaje(ex.Message)
                 Finally
                     dr.Close()
                 End Try
             Catch ex As Exception
+                Mensaje(ex.Message)
             End Try
 
         End If
@@ -225,15 +227,19 @@ Partial Public Class Inventario
                 codmoneda = TextBox6.Tag
                 CotizacionMonedaProducto()
                 If TextBox10.Tag <> TextBox6.Tag Then
-                    Dim valorCosto As Decimal = TxtMoneda4.Text
-                    Dim valorCoheficientemoneda As Decimal = TxtMoneda15.Text
-                    Dim valorCotizacionMonedasistema As Decimal = TxtMoneda1.Text
-                    Dim total As New Decimal
-                    total = valorCosto * valorCoheficientemoneda
-                    total = total / valorCotizacionMonedasistema
-                    TxtMoneda4.Text = total
-                    TxtMoneda4.DataBindings.Clear()
-                    TxtMoneda4.TextoSQL(TxtMoneda4.Text)
+                    If Not IsNumeric(TxtMoneda15.Text) OrElse Not IsNumeric(TxtMoneda1.Text) OrElse CDec(TxtMoneda1.Text) = 0 Then
+                        Mensaje("No existe una cotización cargada para la fecha " & TextBox5.Text & " , por favor ingrese una")
+                    Else
+                        Dim valorCosto As Decimal = TxtMoneda4.Text
+                        Dim valorCoheficientemoneda As Decimal = TxtMoneda15.Text
+                        Dim valorCotizacionMonedasistema As Decimal = TxtMoneda1.Text
+                        Dim total As New Decimal
+                        total = valorCosto * valorCoheficientemoneda
+                        total = total / valorCotizacionMonedasistema
+                        TxtMoneda4.Text = total
+                        TxtMoneda4.DataBindings.Clear()
+                        TxtMoneda4.TextoSQL(TxtMoneda4.Text)
+                    End If
                 End If
 
                 If TxtMoneda4.Text = 0 Then
