@@ -30,8 +30,9 @@ Partial Public Class Inventario
 
         For i = 0 To myArr.Count - 1
             ' Each line must hold a code and a quantity separated by a comma. A line with no comma
-            ' has no partes(1) and throws. CDec parses using the current culture.
+            ' has no partes(1) and is skipped. CDec parses using the current culture.
             Dim partes() As String = Split(myArr.Item(i), ",") ' Partes contiene cada elemento de la linea de texto..
+            If partes.Length < 2 Then Continue For
             For j = 0 To dtArchivo.Rows.Count - 1
                 If partes(0) = dtArchivo.Rows(j).Item("CODIGO") Then
                     ' A repeated code adds its quantity to the first row with that code, so each
@@ -187,9 +188,9 @@ Partial Public Class Inventario
             TextBox2.Focus()
             Return False
         End If
-        If TextBox2.Text = "" Then
+        If TextBox3.Text = "" Then
             Mensaje("Ingrese un Tipo de Comprobante")
-            TextBox2.Focus()
+            TextBox3.Focus()
             Return False
         End If
         If TextBox4.Text = "" Then
