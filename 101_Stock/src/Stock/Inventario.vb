@@ -174,6 +174,9 @@ Partial Public Class Inventario
 
         ' The new set is empty, so Tables("detInventario") returns Nothing and the grid is left
         ' unbound until a line is added.
+        If detInventario.DataSet IsNot Nothing Then
+            detInventario.DataSet.Tables.Remove(detInventario)
+        End If
         myDataSet = New DataSet("detInventario")
         dgDetalle.DataSource = myDataSet.tables("detInventario")
         detInventario.Rows.Clear()
@@ -473,9 +476,9 @@ Partial Public Class Inventario
         TextBox9.Tag = detInventario.Rows(Linea - 1)("CodProducto")
         TextBox10.Text = detInventario.Rows(Linea - 1)("Descripcion")
         TxtMoneda3.Text = detInventario.Rows(Linea - 1)("Cantidad")
-        ' The cost box is reloaded from the UltimoCosto column, while MakeDataSet writes the box
-        ' into Costo and fills UltimoCosto from TxtMoneda18.
-        TxtMoneda4.Text = detInventario.Rows(Linea - 1)("UltimoCosto")
+        ' The cost box is reloaded from the Costo column, which MakeDataSet writes from the box;
+        ' UltimoCosto is filled from TxtMoneda18.
+        TxtMoneda4.Text = detInventario.Rows(Linea - 1)("Costo")
         ' Bindings are cleared before TextoSQL sets the box values.
         TxtMoneda3.DataBindings.Clear()
         TxtMoneda4.DataBindings.Clear()
