@@ -50,7 +50,7 @@ Partial Public Class InventarioNorvodor
         dtCodigo.Rows.Clear()
         dtCodigo = aperturacierre.DsRecorrerDescripcion(parametro_busqueda)
         dtDescripcion.Rows.Clear()
-        dtDescripcion = aperturacierre.DsRecorrerDescripcion(Val(txtApertura.Text.Trim))
+        dtDescripcion = aperturacierre.DsRecorrerDescripcion(parametro_busqueda)
         txtSucursal.DataBindings.Add(New Binding("Text", dtDescripcion, "NUMSUCURSAL"))
         txtSucursal.DataBindings.Add(New Binding("Tag", dtDescripcion, "CODSUCURSAL"))
         DesSucursal.DataBindings.Add(New Binding("Text", dtDescripcion, "DESSUCURSAL"))
