@@ -15,7 +15,7 @@ Partial Public Class InventarioNorvodor
         ' adding, it starts on an empty table with dtCabecera's columns. When ordenLinea is above
         ' 0, the current dt is kept.
         If modificando = True And ordenLinea = 0 Then
-            If Not dgDetalle Is Nothing Then
+            If Not dgDetalle.DataSource Is Nothing Then
                 ordenLinea = dgDetalle.DataSource.Rows.Count
                 dt = dgDetalle.DataSource.clone
                 dt = dgDetalle.DataSource
@@ -206,6 +206,7 @@ Partial Public Class InventarioNorvodor
 
         ' Me.Linea is the 1-based LIN taken from the grid, so row Linea - 1 is read. This only
         ' matches while LIN stays contiguous.
+        Dim dtCabecera As DataTable = CType(dgDetalle.DataSource, DataTable)
         TxtLinea.Text = dtCabecera.Rows(Me.Linea - 1).Item("LIN")
         txtProdDesde.Tag = dtCabecera.Rows(Me.Linea - 1).Item("CODPRODUCTODESDE")
         txtProdDesde.Text = dtCabecera.Rows(Me.Linea - 1).Item("CODIGOBARRADESDE")
