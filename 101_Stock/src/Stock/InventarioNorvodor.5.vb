@@ -29,9 +29,9 @@ Partial Public Class InventarioNorvodor
         ' load.
         dtaux = dtCabecera.Clone
         filaCabecera = dtaux.NewRow
-        ' One row is added before the loop. Each later row is added at the end of an iteration, so
-        ' row i already exists when it is filled.
-        dtaux.Rows.Add(filaCabecera)
+        ' When there are detail rows, one row is added before the loop. Each later row is added at
+        ' the end of an iteration, so row i already exists when it is filled.
+        If dtDetalle.Rows.Count > 0 Then dtaux.Rows.Add(filaCabecera)
         Try
             For i = 0 To dtDetalle.Rows.Count - 1
                 ' Line numbers start at 1. With three detail rows, LIN is 1, 2 and 3.
@@ -279,7 +279,7 @@ Partial Public Class InventarioNorvodor
                     Mensaje("Ingrese la fecha de apertura", WinPopup1)
                     txtFecApertura.Focus()
                 Else
-                    If txtControlador.Text = "" Then
+                    If txtControlador.Text = "" OrElse Val(txtControlador.Tag) = 0 Then
                         Mensaje("Ingrese un Controlador", WinPopup1)
                     Else
                         If cmdGrabar.Text = "&Grabar" Then
