@@ -80,6 +80,8 @@ Partial Public Class Inventario_Vital
         TextBox4.DataBindings.Add(New Binding("Text", dtDescripcion, "NUMINVENTARIO"))
         Fecha1.DataBindings.Add(New Binding("Text", dtDescripcion, "FECHAINVENTARIO"))
         TextBox6.DataBindings.Add(New Binding("Tag", dtDescripcion, "CODMONEDA"))
+        TextBox6.Text = funcion.Descripcion_Tabla("NUMMONEDA", "MONEDA", "CODMONEDA", TextBox6.Tag, EmpCodigo)
+        Label7.Text = funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA", TextBox6.Tag, EmpCodigo)
         TxtMoneda1.DataBindings.Add(New Binding("Text", dtDescripcion, "COTIZACION1"))
         TxtMoneda2.DataBindings.Add(New Binding("Text", dtDescripcion, "COTIZACION2"))
 
@@ -121,6 +123,8 @@ Partial Public Class Inventario_Vital
         TextBox4.DataBindings.Add(New Binding("Text", dtDescripcion, "NUMINVENTARIO"))
         Fecha1.DataBindings.Add(New Binding("Text", dtDescripcion, "FECHAINVENTARIO"))
         TextBox6.DataBindings.Add(New Binding("Tag", dtDescripcion, "CODMONEDA"))
+        TextBox6.Text = funcion.Descripcion_Tabla("NUMMONEDA", "MONEDA", "CODMONEDA", TextBox6.Tag, EmpCodigo)
+        Label7.Text = funcion.Descripcion_Tabla("DESMONEDA", "MONEDA", "CODMONEDA", TextBox6.Tag, EmpCodigo)
         TxtMoneda1.DataBindings.Add(New Binding("Text", dtDescripcion, "COTIZACION1"))
         TxtMoneda2.DataBindings.Add(New Binding("Text", dtDescripcion, "COTIZACION2"))
 
@@ -211,6 +215,10 @@ Partial Public Class Inventario_Vital
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
 
         Catch
+            TxtMoneda1.DataBindings.Clear()
+            TxtMoneda2.DataBindings.Clear()
+            TxtMoneda1.Text = "0"
+            TxtMoneda2.Text = "0"
         Finally
             ' This runs even when the fetch above failed, so the warning depends on whatever text
             ' the boxes hold at that point.
