@@ -8,6 +8,7 @@ Partial Public Class Inventario_Vital
 #Region "Detalle"
 
 #Region "Declaraciones <Detalle>"
+    Private detalleAgregado As Boolean
 #End Region
 
 #Region "Funciones <Detalle>"
@@ -144,6 +145,7 @@ Partial Public Class Inventario_Vital
 
 #Region "agregarDetalle <Detalle>"
     Public Sub agregarDetalle()
+        detalleAgregado = False
         If TextBox9.Text.Length = 0 Then
             Mensaje("Ingrese un Producto", WinPopup1)
             TextBox9.Focus()
@@ -203,6 +205,7 @@ Partial Public Class Inventario_Vital
 
         ' The merge must finish before this, so the summed quantity, mode and linea are already
         ' set.
+        detalleAgregado = True
         MakeDataSet()
         MakeDataStyle()
         limpiardetalle()
@@ -272,12 +275,14 @@ Partial Public Class Inventario_Vital
 #Region "Eventos <Detalle>"
 
     Private Sub txtFocus_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFocus.GotFocus
-        ' The text of txtFocus works as a command. "linea" adds the line, then switches the text,
-        ' so the second check below also runs in the same call and clears the fields.
+        ' The text of txtFocus works as a command. "linea" adds the line and, when it was added,
+        ' switches the text, so the second check below also runs in the same call and clears the fields.
         If txtFocus.Text = "linea" Then
             agregarDetalle()
-            txtFocus.Text = "agregarNuevoDetalle()"
-            txtFocus.Focus()
+            If detalleAgregado Then
+                txtFocus.Text = "agregarNuevoDetalle()"
+                txtFocus.Focus()
+            End If
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
