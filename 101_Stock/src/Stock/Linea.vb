@@ -15,7 +15,7 @@ Partial Public Class Linea
 
     ''' <summary>
     ''' Colour names are kept so Linea_Closing can save them and Configuraciones can rebuild them
-    ''' with Color.FromName.
+    ''' with AColor.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
@@ -78,11 +78,11 @@ Partial Public Class Linea
                 End If
 
                 If node.Attributes.GetNamedItem("key").Value = "LineaColor1" Then
-                    TopLeftColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
                 If node.Attributes.GetNamedItem("key").Value = "LineaColor2" Then
-                    BottomRightColor.Color = Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next node
@@ -444,6 +444,8 @@ Partial Public Class Linea
         If Campo_clave_tablas <> 0 Then
             ' Campo_clave_tablas is the CODLINEA picked in the search dialog; 0 means nothing was
             ' picked.
+            CargarDatos = True
+            VerificarDatos()
             TextBox1.Text = Campo_clave_tablas
             AsignarDataBindsBuscar(Campo_clave_tablas)
             Dim i As Integer = 0
@@ -455,7 +457,10 @@ Partial Public Class Linea
                     End If
                 Next i
             End With
-            Me.BindingContext(ds, "table").Position = i - 1
+            Me.BindingContext(ds, "Table").Position = i - 1
+            If i > dtCodigo.Rows.Count Then
+                AsignarDataBinds(ds)
+            End If
         End If
     End Sub
     Private Sub AsignarDataBinds(ByVal ds As DataSet)
