@@ -87,10 +87,10 @@ Partial Public Class ListaPreciosVenta
                     End If
                 End If
                 If _node.Attributes.GetNamedItem("key").Value = (Me.Name.ToString & "Color1") Then
-                    Me.TopLeftColor.Color = System.Drawing.Color.FromName(_node.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(_node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If _node.Attributes.GetNamedItem("key").Value = (Me.Name.ToString & "Color2") Then
-                    Me.BottomRightColor.Color = System.Drawing.Color.FromName(_node.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(_node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -331,7 +331,7 @@ Partial Public Class ListaPreciosVenta
     Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                Me.Fecha2.Focus()
+                Me.FlatComboBox3.Focus()
                 e.Handled = True : Exit Sub
 
             Case Keys.Down
