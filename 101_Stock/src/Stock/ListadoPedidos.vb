@@ -102,7 +102,7 @@ Partial Public Class ListadoPedidos
             ' This Finally runs whether or not the lookup failed. The warning fires when the rate
             ' text reads as zero, so a missing rate for the date is reported here rather than by
             ' the Catch.
-            If Me.txtCotizacion.Text = 0 Then
+            If Me.txtCotizacion.Text.Trim = "" OrElse Me.txtCotizacion.Text = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & FechaHasta.FechaCadena & " , por favor ingrese una")
             End If
         End Try
@@ -287,7 +287,7 @@ Partial Public Class ListadoPedidos
         End If
     End Sub
 
-    Private Sub txtClienteHasta_MultilineChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtClienteHasta.MultilineChanged
+    Private Sub txtClienteHasta_MultilineChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtClienteHasta.Validated
         Mensaje(funcion.descripcion_rango(txtClienteHasta, lblClienteHasta, "NUMCLIENTE", "CLIENTES", "RTRIM(APELLIDO)+ ', '+ RTRIM(NOMBRE)", EmpCodigo))
     End Sub
 
@@ -477,12 +477,12 @@ Partial Public Class ListadoPedidos
             End If
         End If
         If KeyAscii = 42 Then
-            Call Buscar_Tabla("VENTAS", "NUMVENTA", "CODVENTA", "CONVERT(VARCHAR(10),FECHAVENTA,103)", "Buscar Facturas")
+            Call Buscar_Tabla("MONEDA", "DESMONEDA", "CODMONEDA", "NUMMONEDA", "Buscar Moneda")
             If Campo_clave_tablas = 0 Then
             Else
                 Me.txtMonedaDesde.Tag = Campo_clave_tablas
-                Me.txtMonedaDesde.Text = Campo_descripcion_tablas
-                Me.lblMonedaDesde.Text = Campo_numero_tablas
+                Me.txtMonedaDesde.Text = Campo_numero_tablas
+                Me.lblMonedaDesde.Text = Campo_descripcion_tablas
             End If
             KeyAscii = 0
         End If
@@ -491,8 +491,8 @@ Partial Public Class ListadoPedidos
         End If
     End Sub
 
-    Private Sub txtMonedaDesde_StyleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMonedaDesde.StyleChanged
-        Mensaje(funcion.descripcion_rango(txtMonedaDesde, lblMonedaDesde, "NUMVENTA", "VENTAS", "CONVERT(VARCHAR(10),FECHAVENTA,103)", EmpCodigo))
+    Private Sub txtMonedaDesde_StyleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMonedaDesde.Validated
+        Mensaje(funcion.descripcion_rango(txtMonedaDesde, lblMonedaDesde, "NUMMONEDA", "MONEDA", "DESMONEDA", EmpCodigo))
     End Sub
 
     Private Sub txtMonedaHasta_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtMonedaHasta.KeyDown
@@ -516,12 +516,12 @@ Partial Public Class ListadoPedidos
             End If
         End If
         If KeyAscii = 42 Then
-            Call Buscar_Tabla("VENTAS", "NUMVENTA", "CODVENTA", "CONVERT(VARCHAR(10),FECHAVENTA,103)", "Buscar Facturas")
+            Call Buscar_Tabla("MONEDA", "DESMONEDA", "CODMONEDA", "NUMMONEDA", "Buscar Moneda")
             If Campo_clave_tablas = 0 Then
             Else
                 Me.txtMonedaHasta.Tag = Campo_clave_tablas
-                Me.txtMonedaHasta.Text = Campo_descripcion_tablas
-                Me.lblMonedaHasta.Text = Campo_numero_tablas
+                Me.txtMonedaHasta.Text = Campo_numero_tablas
+                Me.lblMonedaHasta.Text = Campo_descripcion_tablas
             End If
             KeyAscii = 0
         End If
