@@ -24,6 +24,8 @@ Partial Public Class Logos
         txtTipologo.Text = ""
         txtTipologo.Tag = ""
         txtDescripcion.Text = ""
+        PictureBox1.Tag = ""
+        PictureBox1.Image = Nothing
     End Sub
 
     Private Sub LimpiarDatabinds()
@@ -146,9 +148,9 @@ Partial Public Class Logos
         txtTipologo.DataBindings.Add(New Binding("Text", dtDescripcion, "NUMLOGO"))
         txtDescripcion.DataBindings.Add(New Binding("Text", dtDescripcion, "DESCRIPCION"))
 
-        ' Only the first row of the lookup is shown. The lookup must return at least one row,
-        ' because Rows(0) is read outside the Try.
-        If Not IsDBNull(dtDescripcion.Rows(0).Item("IMAGEN")) Then
+        ' Only the first row of the lookup is shown. An empty lookup is treated as a record
+        ' without an image.
+        If dtDescripcion.Rows.Count > 0 AndAlso Not IsDBNull(dtDescripcion.Rows(0).Item("IMAGEN")) Then
             Try
                 Dim ms As New IO.MemoryStream(CType(dtDescripcion.Rows(0).Item("IMAGEN"), Byte()))
                 Dim img As Image = RedimensionarImagen( _
@@ -194,7 +196,7 @@ Partial Public Class Logos
         txtTipologo.DataBindings.Add(New Binding("Text", dtDescripcion, "NUMLOGO"))
         txtDescripcion.DataBindings.Add(New Binding("Text", dtDescripcion, "DESCRIPCION"))
 
-        If Not IsDBNull(dtDescripcion.Rows(0).Item("IMAGEN")) Then
+        If dtDescripcion.Rows.Count > 0 AndAlso Not IsDBNull(dtDescripcion.Rows(0).Item("IMAGEN")) Then
 
             Try
                 Dim ms As New IO.MemoryStream(CType(dtDescripcion.Rows(0).Item("IMAGEN"), Byte()))
@@ -203,6 +205,9 @@ Partial Public Class Logos
                 PictureBox1.Image = img
                 PictureBox1.Tag = CType(dtDescripcion.Rows(0).Item("IMAGEN"), Byte())
             Catch ex As Exception
+                PictureBox1.Image = Nothing
+                PictureBox1.Tag = dtDescripcion.Rows(0).Item("IMAGEN")
+                MsgBox(ex.ToString)
             End Try
         Else
             PictureBox1.Tag = ""
@@ -260,11 +265,17 @@ Partial Public Class Logos
         If dialo.FileName = "" Then
         Else
             Dim img As Image
-            img = Image.FromFile(dialo.FileName)
+            Try
+                img = Image.FromFile(dialo.FileName)
+            Catch ex As Exception
+                MsgBox(ex.ToString)
+                Exit Sub
+            End Try
 
             Try
                 PictureBox1.Image = img
                 PictureBox1.Image = New Bitmap(PictureBox1.Image, PictureBox1.Size)
+                img.Dispose()
             Catch ex As Exception
                 PictureBox1.BackgroundImage = img
                 PictureBox1.BackgroundImageLayout = ImageLayout.Stretch
@@ -372,6 +383,7 @@ Partial Public Class Logos
         CargarDatos = True
         If cmdGrabar.Text = "&Grabar Mod." Then
             cmdGrabar.Text = "&Grabar"
+            AsignarDatabindsBuscar(CLng(Val(txtTipologo.Tag)))
         Else
             Limpiar()
             VerificarDatos()
