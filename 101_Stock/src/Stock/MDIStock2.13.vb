@@ -103,6 +103,7 @@ Partial Public Class MDIStock2
             If MsgBox("Hay comprobantes electrónicos pendientes de envío, ¿Desea Verificarlos?", MsgBoxStyle.YesNo + MsgBoxStyle.Information) = MsgBoxResult.Yes Then
                 Dim form As New frmPendientesDeEnvios
                 form.ShowDialog()
+                form.Dispose()
             End If
             tmrPendientes.Start()
 
@@ -166,6 +167,7 @@ Partial Public Class MDIStock2
             ' Opened modally through ShowDialog instead of AbreForm, so the main window is blocked
             ' until it closes.
             form.ShowDialog()
+            form.Dispose()
         End If
     End Sub
 
