@@ -80,7 +80,7 @@ Partial Public Class MDIStock2
         texto()
 
 
-        Dim stockmenor As New ProductoStockMinimo
+        Dim stockmenor As ProductoStockMinimo
         ModuloCodigo = "Minimo de Stock"
 
         ' Users without access to "Minimo de Stock" get no warning and no message. The header
@@ -100,6 +100,7 @@ Partial Public Class MDIStock2
             If condicion = 1 Then
                 If MsgBox("Hay productos que se encuentran en su minimo de Stock ¿Desea dirigirse a la pantalla de Control de Stock?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Atención") = MsgBoxResult.Yes Then
 
+                    stockmenor = New ProductoStockMinimo
                     AbreForm(stockmenor)
 
                 End If
