@@ -198,6 +198,7 @@ Partial Public Class MDIStock2
             ' This is the only screen opened modally. The main window stays blocked until the
             ' concept form closes.
             p.ShowDialog()
+            p.Dispose()
         End If
 
     End Sub
