@@ -33,7 +33,14 @@ Partial Public Class MDIStock2
     Private Sub TiposDeNotificacionesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TiposDeNotificacionesToolStripMenuItem.Click
         Dim sent As New TipoNotificaciones
         ModuloCodigo = "TipoNotificacion"
-        AbreForm(sent)
+        If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) <> 0 Then
+            AbreForm(sent)
+            If Not sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", sent.cmdAnterior, sent.cmdPrimero, sent.cmdSiguiente, sent.cmdUltimo, sent.cmdEliminar, sent.cmdBuscar, sent.cmdNuevo, sent.cmdModificar, EmpCodigo) Then
+                MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
+            End If
+        Else
+            MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
+        End If
     End Sub
 
     Private Sub AjusteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AjusteToolStripMenuItem.Click
