@@ -792,12 +792,6 @@ Partial Public Class EstadisticoVentasPorClientes
             txtClienteAso.Focus()
         End If
 
-        If KeyAscii = 42 Then
-
-            Mensaje(Fecha2.Mensaje, Nothing)
-
-        End If
-
 
     End Sub
 
