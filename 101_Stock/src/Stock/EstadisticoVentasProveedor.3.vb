@@ -183,9 +183,6 @@ Partial Public Class EstadisticoVentasProveedor
         If KeyAscii = 13 Then
             TextBox11.Focus()
         End If
-        If KeyAscii = 42 Then
-            Mensaje(Fecha2.Mensaje)
-        End If
     End Sub
     Private Sub TextBox11_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox11.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
