@@ -479,7 +479,12 @@ Partial Class EstadisticoComprasProveedor
         End If
         If TextBox1.Text.Length <> 0 And TextBox2.Text.Length <> 0 Then
             ' Equal ends pass, so a range with the same product on both sides is valid.
-            If TextBox2.Text < TextBox1.Text Then
+            Dim desdeNum, hastaNum As Decimal
+            Dim hastaMenor As Boolean = TextBox2.Text < TextBox1.Text
+            If chkNumerico.Checked AndAlso Decimal.TryParse(TextBox1.Text.Trim, desdeNum) AndAlso Decimal.TryParse(TextBox2.Text.Trim, hastaNum) Then
+                hastaMenor = hastaNum < desdeNum
+            End If
+            If hastaMenor Then
                 Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....", Nothing)
                 TextBox2.Focus()
                 Return False
