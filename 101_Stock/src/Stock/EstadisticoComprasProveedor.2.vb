@@ -512,6 +512,13 @@ Partial Class EstadisticoComprasProveedor
                 Return False
             End If
         End If
+        If TextBox11.Text.Trim.Length <> 0 And TextBox12.Text.Trim.Length <> 0 Then
+            If TextBox12.Text.Trim < TextBox11.Text.Trim Then
+                Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....", Nothing)
+                TextBox12.Focus()
+                Return False
+            End If
+        End If
         Return True
     End Function
 
