@@ -22,10 +22,12 @@ Partial Public Class EstadisticoComprasProveedor
         ' With chkNumerico checked, only numeric codes are kept and they are compared as numbers.
         ' Compared as text, '10' sorts before '9'; as NUMERIC(30,0), 9 comes before 10.
         If (chkNumerico.Checked = True) Then
-            condicion = condicion & " AND ISNUMERIC(P.CODIGOBARRA) <> 0 "
+            Dim codigo As String = "LTRIM(RTRIM(P.CODIGOBARRA))"
+            Dim esNumero As String = codigo & " <> '' AND " & codigo & " NOT LIKE '%[^0-9]%' AND LEN(" & codigo & ") <= 30"
+            condicion = condicion & " AND " & esNumero & " "
             ' CampoArt is used by the product code bounds below, so this swap must happen before
             ' those are built.
-            CampoArt = "CAST(P.CODIGOBARRA AS NUMERIC(30,0))"
+            CampoArt = "CAST(CASE WHEN " & esNumero & " THEN " & codigo & " END AS NUMERIC(30,0))"
         End If
         ' Each bound pair follows one rule. Both filled gives a closed range, one filled gives an
         ' open-ended range, and neither filled adds no filter.
