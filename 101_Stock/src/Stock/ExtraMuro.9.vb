@@ -58,7 +58,9 @@ Partial Public Class ExtraMuro
             For int = 0 To detAjustes.Rows.Count - 1
                 If ((EstadoDetalle = 2) = True) And (int <> Linea) Then
                     If detAjustes.Rows(int).Item("NumCedula") = TextBox10.Text Then
-                        TextBox9.Focus()
+                        Mensaje("Ya existe este Número de Documento  en el detalle...!", WinPopup1)
+                        TextBox10.Focus()
+                        Exit Sub
                     Else
                         TextBox9.Focus()
                     End If
