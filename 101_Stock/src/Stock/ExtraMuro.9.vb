@@ -110,7 +110,7 @@ Partial Public Class ExtraMuro
                 Dim FICHA As Object = funcion.ExecuteScalar("" &
 " SELECT isnull(LTRIM(RTRIM(MAX(NUMFICHA))),0)  FROM clientesfichas C LEFT OUTER JOIN CLIENTES CC ON C.CODCLIENTE=CC.CODCLIENTE " &
 " WHERE NUMCEDULA = '" & TextBox10.Text.Trim.Replace("'", "''") & "' and c.CODSUCURSAL= " & SucCodigo & " ")
-                If FICHA = Nothing Then
+                If FICHA = Nothing OrElse FICHA = "0" Then
                     Dim fi As String
                     fi = funcion.ExecuteScalar("" &
 " SELECT FICHANUMERO FROM " & " EXTRAMURODETALLE with(nolock)" &
