@@ -163,7 +163,7 @@ Partial Public Class ExtraMuro
 
                 TextBox31.Text = funcion.ExecuteScalar("SELECT  case ISNULL(LTRIM(RTRIM(max(DIABETES))),'') when 'NULL'  then ''ELSE  ISNULL(LTRIM(RTRIM(max(DIABETES))),'')END DIABETES FROM EXTRAMURODETALLE WHERE NUMCEDULA='" & TextBox10.Text.Trim.Replace("'", "''") & "'")
                 TextBox34.Text = funcion.ExecuteScalar("SELECT  case ISNULL(LTRIM(RTRIM(max(HIPERTENSION))),'') when 'NULL' then ''ELSE  ISNULL(LTRIM(RTRIM(max(HIPERTENSION))),'')END HIPERTENSION FROM EXTRAMURODETALLE WHERE NUMCEDULA='" & TextBox10.Text.Trim.Replace("'", "''") & "'")
-                TextBox30.Tag = funcion.ExecuteScalar("SELECT max(CODDISCAPACIDAD) FROM EXTRAMURODETALLE WHERE NUMCEDULA='" & TextBox10.Text.Trim.Replace("'", "''") & "'")
+                TextBox30.Tag = funcion.ExecuteScalar("SELECT isnull(max(CODDISCAPACIDAD),0) FROM EXTRAMURODETALLE WHERE NUMCEDULA='" & TextBox10.Text.Trim.Replace("'", "''") & "'")
                 TextBox30.Text = funcion.ExecuteScalar("SELECT isnull(max(NUMDISCAPACIDAD),'') FROM DISCAPACIDAD WHERE CODDISCAPACIDAD=" & TextBox30.Tag & " ")
                 Label51.Text = funcion.ExecuteScalar("SELECT max(DESDISCAPACIDAD) FROM DISCAPACIDAD WHERE CODDISCAPACIDAD=" & TextBox30.Tag & " ")
 
