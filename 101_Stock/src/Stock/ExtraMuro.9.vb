@@ -215,7 +215,7 @@ Partial Public Class ExtraMuro
                         End If
 
                         g = Descripcion_Tabla("ISNULL(TELEFONO,'0')", "CLIENTES", "NUMCEDULA", TextBox10.Text.Replace("'", "''"), EmpCodigo)
-                        If g = "" Then
+                        If g = "" Or g = "0" Then
                             Dim numero As String
                             numero = Descripcion_Tabla("ISNULL(CELULAR,'0')", "CLIENTES", "NUMCEDULA", TextBox10.Text.Replace("'", "''"), EmpCodigo)
                             TextBox8.Text = numero
