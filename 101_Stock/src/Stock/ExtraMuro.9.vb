@@ -224,7 +224,7 @@ Partial Public Class ExtraMuro
                         End If
 
                         s = Descripcion_Tabla("ISNULL(SEXO,'')", "CLIENTES", "NUMCEDULA", TextBox10.Text.Replace("'", "''"), EmpCodigo)
-                        If s = "0" Then
+                        If s = "0" Or s = "" Then
                             TextBox5.Text = ""
                         ElseIf s = "MASCULINO" Then
                             TextBox5.Tag = 1
