@@ -247,9 +247,9 @@ Partial Public Class ExtraMuro
                 If ingre = "" Or ingre = "NULL" Then
                     TextBox32.Text = "" : TextBox33.Text = ""
                 ElseIf ingre = "S" Or ingre = "s" Then
-                    TextBox32.Text = UCase(ingre)
+                    TextBox32.Text = UCase(ingre) : TextBox33.Text = ""
                 Else
-                    TextBox33.Text = ingre
+                    TextBox33.Text = ingre : TextBox32.Text = ""
                 End If
 
                 Dim a = dt.Rows(j).Item("CODCENTRO1")
