@@ -235,11 +235,11 @@ Partial Public Class ExtraMuro
                 End Select
 
                 Select Case dt.Rows(j).Item("ATENCION")
-                    ' "C" fills only TextBox37 and "E" only TextBox44, and the other box is left
-                    ' as it was. Other codes change neither.
+                    ' "C" fills only TextBox37 and "E" only TextBox44, and the other box is
+                    ' cleared. Other codes change neither.
                     Case "NULL", "" : TextBox37.Text = "" : TextBox44.Text = ""
-                    Case "C" : TextBox37.Text = dt.Rows(j).Item("ATENCION")
-                    Case "E" : TextBox44.Text = dt.Rows(j).Item("ATENCION")
+                    Case "C" : TextBox37.Text = dt.Rows(j).Item("ATENCION") : TextBox44.Text = ""
+                    Case "E" : TextBox44.Text = dt.Rows(j).Item("ATENCION") : TextBox37.Text = ""
                 End Select
 
                 ' Typed as String, so a DBNull here also throws.
