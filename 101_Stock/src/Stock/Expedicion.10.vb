@@ -38,7 +38,7 @@ Partial Public Class Expedicion
     Private Sub TxtMoneda6_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMoneda6.Validated
         If cmdGrabar.Enabled Then
             If cmdGrabar.Text = "&Grabar" Or cmdGrabar.Text = "&GrabarMod." Then
-                If Val(TxtMoneda6.Text) > 0 Then
+                If Val(TxtMoneda6.Text) > 0 AndAlso IsNumeric(TxtMoneda6.Text) Then
                     '\\CALCULAR TOTAL
                     If TxtMoneda3.Text.Length = 0 Then TxtMoneda3.Text = 0
                     If TxtMoneda4.Text.Length = 0 Then TxtMoneda4.Text = 0
