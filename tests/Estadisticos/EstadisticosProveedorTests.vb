@@ -95,4 +95,20 @@ Public Class EstadisticosProveedorTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ElRangoDeCodigosNumericosSeComparaComoNumero()
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            ' With the numeric box ticked, as the screens open, 97001 to 100000 is a valid range of codes
+            ' although "100000" sorts before "97001" as text.
+            Dim rango As Action(Of Form) = Sub(f)
+                                               f.Controls.Find("TextBox1", True).Single.Text = "97001"
+                                               f.Controls.Find("TextBox2", True).Single.Text = "100000"
+                                           End Sub
+            Assert.Contains(Mostrar(New EstadisticoComprasProveedor, rango), Function(f) f.StartsWith("97|PROVEEDOR C11|97001|"))
+            Assert.Contains(Mostrar(New EstadisticoVentasProveedor, rango), Function(f) f.StartsWith("97|PROVEEDOR C11|97001|"))
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
 End Class
