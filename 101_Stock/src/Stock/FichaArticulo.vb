@@ -740,6 +740,13 @@ Partial Public Class FichaArticulo
                 TextBox4.Focus() : Return False
             End If
         End If
+        'Rubros
+        If TextBox11.Text.Trim.Length <> 0 And TextBox12.Text.Trim.Length <> 0 Then
+            If TextBox11.Text > TextBox12.Text Then
+                Mensaje("El Hasta no puede ser menor al desde. Favor Verifique....")
+                TextBox12.Focus() : Return False
+            End If
+        End If
         'Fechas
         If TextBox15.Text.Trim.Length <> 0 Or TextBox16.Text.Trim.Length <> 0 Then
             If TextBox15.Text.Trim <> "" Then
