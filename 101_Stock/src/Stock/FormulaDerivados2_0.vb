@@ -634,6 +634,8 @@ Partial Public Class FormulaDerivados2_0
     Private Sub MonedaCotizacion()
 
         Try
+            TxtMoneda1.Text = "0"
+            TxtMoneda2.Text = "0"
             Dim DsMoneda As New DataSet
             DecimalMoneda()
 
