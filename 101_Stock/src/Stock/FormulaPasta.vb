@@ -501,6 +501,8 @@ Partial Public Class FormulaPasta
 
     Private Sub MonedaCotizacion()
         Try
+            TxtMoneda1.Text = "0"
+            TxtMoneda2.Text = "0"
             Dim dsCotizacion As New DataSet
             DecimalMoneda()
             dsCotizacion = Principal.funcion.Moneda_Cotizacion(Principal.EmpCodigo, CLng(TextBox6.Tag), Fecha1.FechaCadena)
