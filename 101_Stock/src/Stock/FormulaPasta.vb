@@ -768,6 +768,11 @@ Partial Public Class FormulaPasta
                 TxtMoneda18.TextoSQL(TxtMoneda18.Text)
                 TxtMoneda19.TextoSQL(TxtMoneda19.Text)
                 If TextBox10.Tag <> TextBox6.Tag Then
+                    If Not IsNumeric(TxtMoneda1.Text) OrElse Not IsNumeric(TxtMoneda15.Text) OrElse CDec(TxtMoneda1.Text) = 0 Then
+                        Principal.Mensaje("No existe una cotización cargada para la fecha " & Fecha1.FechaCadena & " , por favor ingrese una", WinPopup1)
+                        TextBox9.Focus()
+                        Exit Sub
+                    End If
                     costo = CDec(TxtMoneda18.Text)
                     costoPromedio = CDec(TxtMoneda19.Text)
                     cotiproducto = CDec(TxtMoneda15.Text)
