@@ -646,6 +646,8 @@ Partial Public Class FormulaCostosServicio
     Private Sub MonedaCotizacion()
 
         Try
+            TxtMoneda1.Text = "0"
+            TxtMoneda2.Text = "0"
 
             DecimalMoneda()
 
