@@ -107,10 +107,10 @@ Partial Public Class FichaArticuloN
                     End If
                 End If
                 If (objResourceEnum.Attributes.GetNamedItem("key").Value = "FichaArticuloColor1") Then
-                    Me.TopLeftColor.Color = System.Drawing.Color.FromName(objResourceEnum.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(objResourceEnum.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If (objResourceEnum.Attributes.GetNamedItem("key").Value = "FichaArticuloColor2") Then
-                    Me.BottomRightColor.Color = System.Drawing.Color.FromName(objResourceEnum.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(objResourceEnum.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next objResourceEnum
