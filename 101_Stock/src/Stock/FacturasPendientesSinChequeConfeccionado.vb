@@ -405,7 +405,7 @@ Partial Public Class FacturasPendientesSinChequeConfeccionado
         Mensaje(funcion.descripcion_rango(TextBox9, Label8, "NUMPROVEEDOR", "PROVEEDOR", "RTRIM(APELLIDO)+', '+RTRIM(NOMBRE)", EmpCodigo))
         Me.TextBox9.Tag = funcion.Descripcion_Tabla("CODPROVEEDOR", "PROVEEDOR", "NUMPROVEEDOR", TextBox9.Text.Trim, EmpCodigo)
 
-        Mensaje(funcion.validacion_rango_informe(Me.Label8, Me.Label12))
+        Mensaje(funcion.validacion_rango_informe(Me.TextBox9, Me.TextBox10))
     End Sub
 
     Private Sub TextBox10_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox10.TextChanged
@@ -461,7 +461,7 @@ Partial Public Class FacturasPendientesSinChequeConfeccionado
 
         Me.TextBox10.Tag = funcion.Descripcion_Tabla("CODPROVEEDOR", "PROVEEDOR", "NUMPROVEEDOR", Me.TextBox10.Text.Trim, EmpCodigo)
 
-        Mensaje(funcion.validacion_rango_informe(Me.Label8, Me.Label12))
+        Mensaje(funcion.validacion_rango_informe(Me.TextBox9, Me.TextBox10))
     End Sub
 
     Private Sub Fecha2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Fecha2.TextChanged
