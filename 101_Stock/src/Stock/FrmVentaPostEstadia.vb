@@ -884,20 +884,22 @@ Partial Public Class FrmVentaPostEstadia
             Return False
         End If
 
-        codVendedor = sentFuncion.Validar_Tabla("ISNULL(CODVENDEDOR,0)", "CLIENTES", "CODCLIENTE", CStr(codCliente), CStr(Principal.EmpCodigo))
-        codLista = sentFuncion.Validar_Tabla("ISNULL(CODLISTA,0)", "CLIENTES", "CODCLIENTE", CStr(codCliente), CStr(Principal.EmpCodigo))
+        Dim vendedor As Long = sentFuncion.Validar_Tabla("ISNULL(CODVENDEDOR,0)", "CLIENTES", "CODCLIENTE", CStr(codCliente), CStr(Principal.EmpCodigo))
+        Dim lista As Long = sentFuncion.Validar_Tabla("ISNULL(CODLISTA,0)", "CLIENTES", "CODCLIENTE", CStr(codCliente), CStr(Principal.EmpCodigo))
 
-        If codVendedor <= 0 Then
+        If vendedor <= 0 Then
             MessageBox.Show("El cliente no posee vendedor asignado.", "Cliente", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
         End If
 
-        If codLista <= 0 Then
+        If lista <= 0 Then
             MessageBox.Show("El cliente no posee lista de precios asignada.", "Cliente", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
         End If
 
         codClienteActual = codCliente
+        codVendedor = vendedor
+        codLista = lista
         txtCliente.Text = desCliente
 
         ' RUC is preferred. The ID card number is shown only when RUC is empty.
