@@ -164,9 +164,8 @@ Partial Public Class GenerarPagoSubAgentes
     End Sub
 
     Private Sub Limpiar()
-        ' Str puts a space before each number, so the text is "01", a space, the month, a space
-        ' and the year; the Fecha control receives it as typed text.
-        Me.Fecha1.Text = "01" + Str(Now.Month) + Str(Now.Year)
+        ' The range starts on the first day of the current month, in the short date format.
+        Me.Fecha1.Text = New Date(Now.Year, Now.Month, 1).ToShortDateString
         Me.Fecha2.Text = Now.ToShortDateString
         Me.TextBox11.Text = ""
         Campo_clave_tablas = CStr(0)
