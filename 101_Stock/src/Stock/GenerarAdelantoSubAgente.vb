@@ -240,6 +240,7 @@ Partial Public Class GenerarAdelantoSubAgente
         Dim dr As SqlClient.SqlDataReader
 
         dr = objFuncion.VerificaDuplicadosProveedores(EmpCodigo)
+        Dim verificado As Boolean = False
 
         Try
 
@@ -249,14 +250,17 @@ Partial Public Class GenerarAdelantoSubAgente
                 Me.TextBox11.Text = Me.TextBox11.Text + (RTrim(dr("NUMPROVEEDOR")) & " " & RTrim(dr("APELLIDO")) & " / " & dr("NUMEROTOL")) & " - " & vbNewLine
                 cont = cont + 1
             End While
+            verificado = True
 
         Catch ex As Exception
             ' The rethrown exception carries only the message text.
             Throw New Exception(Err.Description)
         Finally
             If Not dr Is Nothing Then dr.Close()
-            ' The summary message is shown even when reading fails.
-            If cont = 0 Then
+            ' A failed read shows no message and keeps the exports blocked.
+            If Not verificado Then
+                cont = cont + 1
+            ElseIf cont = 0 Then
                 Dim msj As String = "Registros verificados... No existen duplicaciones... "
                 Mensaje(msj, Nothing)
             Else
@@ -274,6 +278,7 @@ Partial Public Class GenerarAdelantoSubAgente
     Public Sub verificaDuplicadosClientes()
         Dim dr As SqlClient.SqlDataReader
         dr = objFuncion.VerificaDuplicadosClientes(EmpCodigo)
+        Dim verificado As Boolean = False
 
         Try
 
@@ -285,12 +290,15 @@ Partial Public Class GenerarAdelantoSubAgente
                 Me.TextBox11.Text = Me.TextBox11.Text + (RTrim(dr("NUMCLIENTE")) & " " & RTrim(dr("APELLIDO")) & " / " & dr("PROVEEDOR")) & " - " & vbNewLine
                 cont = cont + 1
             End While
+            verificado = True
 
         Catch ex As Exception
             Throw New Exception(Err.Description)
         Finally
             If Not dr Is Nothing Then dr.Close()
-            If cont = 0 Then
+            If Not verificado Then
+                cont = cont + 1
+            ElseIf cont = 0 Then
                 Dim msj As String = "Registros verificados... No existen duplicaciones... "
                 Mensaje(msj, Nothing)
             Else
