@@ -247,6 +247,7 @@ Partial Public Class GeneracionCodigo
     Private Sub TextBox6_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox6.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         Dim Acceptable As Object = "0123456789/" & vbCr & "*" & vbBack
+        If InStr(CStr(Acceptable), Chr(KeyAscii)) = 0 Then KeyAscii = 0
         If KeyAscii = 13 Then
             TextBox5.Focus()
         End If
