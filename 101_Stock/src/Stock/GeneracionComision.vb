@@ -465,6 +465,7 @@ Partial Public Class GeneracionComision
                     Principal.Mensaje("Registro no fue Eliminado", Nothing)
                 End If
             End If
+            Msg.Dispose()
         End If
         cmdNuevo.Focus()
     End Sub
