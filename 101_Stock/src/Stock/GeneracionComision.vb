@@ -878,6 +878,7 @@ Partial Public Class GeneracionComision
     Private Sub Fecha2_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Fecha2.Validated
         Dim Valor As String
         Principal.Mensaje(Fecha2.Mensaje)
+        If cmdGrabar.Enabled = False Then Exit Sub
         ' Blocks a second generation for the same salesperson and the identical start and end
         ' dates. Quotes in the dates are doubled because they are concatenated into the SQL.
         Valor = funcion.ExecuteScalar("SELECT ISNULL(CODCOMISION,0) FROM COMISION WHERE CODVENDEDOR = " & CLng(Val(TextBox2.Tag)) & " AND FECHADESDE = '" & Replace(Fecha1.Text, "'", "''") & "'  AND FECHAHASTA = '" & Replace(Fecha2.Text, "'", "''") & "'")
