@@ -917,6 +917,7 @@ Partial Public Class GeneracionComision
             If TxtMoneda1.Text = "" Then
                 Principal.Mensaje("Registre Porcentaje de Comision para este Rango", Nothing)
                 TxtMoneda6.Focus()
+                Exit Sub
             End If
         End If
         cmdCalcular.Focus()
