@@ -978,7 +978,7 @@ Partial Public Class GeneracionComision
 
 
     Private Sub cmdCalcular_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCalcular.Click
-        If TxtMoneda6.Text <> 0 Then
+        If TxtMoneda6.Text <> "" AndAlso TxtMoneda6.Text <> 0 Then
             ' Commission = total * percentage / 100, using implicit conversion of the field texts.
             ' Example: total 1500000 at 3 gives 45000.
             TxtMoneda5.Text = TxtMoneda6.Text * TxtMoneda1.Text / 100
