@@ -979,6 +979,11 @@ Partial Public Class GeneracionComision
 
     Private Sub cmdCalcular_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCalcular.Click
         If TxtMoneda6.Text <> "" AndAlso TxtMoneda6.Text <> 0 Then
+            If TxtMoneda1.Text = "" Then
+                Principal.Mensaje("Registre Porcentaje de Comision para este Rango", Nothing)
+                TxtMoneda6.Focus()
+                Exit Sub
+            End If
             ' Commission = total * percentage / 100, using implicit conversion of the field texts.
             ' Example: total 1500000 at 3 gives 45000.
             TxtMoneda5.Text = TxtMoneda6.Text * TxtMoneda1.Text / 100
