@@ -357,6 +357,8 @@ Partial Public Class GenerarPagoComision
                         cmdMostrar.Enabled = True
                     End If
                 End If
+            Else
+                cmdMostrar.Enabled = True
             End If
             frmX.Dispose()
         End If
