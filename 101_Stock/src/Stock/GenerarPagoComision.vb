@@ -456,7 +456,7 @@ Partial Public Class GenerarPagoComision
             End If
             If KeyAscii = 13 Then TextBox13.Focus()
             ' "*" fills in today's date.
-            If KeyAscii = 42 Then TextBox2.Text = funFecha()
+            If KeyAscii = 42 Then TextBox2.Text = funFecha() : KeyAscii = 0
         End If
         If KeyAscii = 0 Then
             e.Handled = True
