@@ -705,6 +705,8 @@ Partial Public Class GenerarPagoComision
                 cmdRevertir.Enabled = True
                 Exit Sub
             End If
+        Else
+            cmdRevertir.Enabled = True
         End If
         frmX.Dispose()
 
