@@ -687,12 +687,12 @@ Partial Public Class GenerarPagoComision
             Dim existeProceso As Integer = 0
             ' A run is matched by its exact desde and hasta text, so the dates must be typed as
             ' they were when the run was generated.
-            existeProceso = CInt(sentFuncion.ExecuteScalar("SELECT COUNT(ISNULL(CODGENERACION,0)) AS maximo FROM COMISIONVENTA WHERE FECHAPROCESO = '" & Replace(TextBox2.Text.Trim(), "'", "''") & "' AND FECHAPROCESOFIN = '" & Replace(TextBox13.Text.Trim(), "'", "''") & "'"))
+            existeProceso = CInt(sentFuncion.ExecuteScalar("SELECT COUNT(ISNULL(CODGENERACION,0)) AS maximo FROM COMISIONVENTA WHERE FECHAPROCESO = '" & Replace(TextBox2.Text.Trim(), "'", "''") & "' AND FECHAPROCESOFIN = '" & Replace(TextBox13.Text.Trim(), "'", "''") & "' AND CODEMPRESA = " & EmpCodigo & ""))
             If existeProceso <> 0 Then
                 ' If several generations share the same period, only the one with the highest
                 ' CODGENERACION is reverted. ISNULL turns a missing code into 0, which is reported
                 ' as no data.
-                maximaFecha = CInt(sentFuncion.ExecuteScalar("SELECT MAX(ISNULL(CODGENERACION,0)) AS maximo FROM COMISIONVENTA WHERE FECHAPROCESO = '" & Replace(TextBox2.Text.Trim(), "'", "''") & "' AND FECHAPROCESOFIN = '" & Replace(TextBox13.Text.Trim(), "'", "''") & "'"))
+                maximaFecha = CInt(sentFuncion.ExecuteScalar("SELECT MAX(ISNULL(CODGENERACION,0)) AS maximo FROM COMISIONVENTA WHERE FECHAPROCESO = '" & Replace(TextBox2.Text.Trim(), "'", "''") & "' AND FECHAPROCESOFIN = '" & Replace(TextBox13.Text.Trim(), "'", "''") & "' AND CODEMPRESA = " & EmpCodigo & ""))
                 If maximaFecha > 0 Then
                     Revertir(maximaFecha)
                 Else
