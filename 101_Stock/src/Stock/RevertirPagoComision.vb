@@ -330,6 +330,7 @@ Partial Public Class RevertirPagoComision
                 Else
                     Mensaje("No existen datos en el periodo indicado")
                     cmdRevertir.Enabled = True
+                    mdlMensaje.Dispose()
                     Exit Sub
                 End If
             Else
