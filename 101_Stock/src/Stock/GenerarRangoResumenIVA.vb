@@ -863,6 +863,9 @@ Public Sub infResumenIVA()
     If TxtMoneda1.TxtMonedaBase = 0 Or TxtMoneda1.Text = "" Then
         Call MonedaPredeterminada()
     End If
+    If TxtMoneda1.Text = "" Then
+        Exit Sub
+    End If
     Dim modalidadVenta As Byte
     If FlatRadioButton1.Checked = True Then
         modalidadVenta = 0
@@ -1014,6 +1017,9 @@ End Sub
 Private Sub InformeExcel()
         If TxtMoneda1.TxtMonedaBase = 0 Or TxtMoneda1.Text = "" Then
             Call MonedaPredeterminada()
+        End If
+        If TxtMoneda1.Text = "" Then
+            Exit Sub
         End If
         Dim dtinforme As DataSet
         Dim fileName As String
