@@ -1007,8 +1007,10 @@ End Sub
 ''' Export rebuilds condiciones from the current fields before fetching the rows.
 ''' </summary>
 Private Sub bt_exportar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_exportar.Click
-    ArmarCondicion()
-    InformeExcel()
+    If Validaciones() = True Then
+        ArmarCondicion()
+        InformeExcel()
+    End If
 End Sub
 ''' <summary>
 ''' Asks for a target file, fetches the invoice rows with the same filters as the report, and writes
