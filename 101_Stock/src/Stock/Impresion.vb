@@ -46,7 +46,7 @@ Partial Public Class Impresion
 
     ''' <summary>
     ''' The colour names are kept for _Closing, which writes them to ElriVo.xml; Configuraciones
-    ''' reads them back with Color.FromName.
+    ''' reads them back by name, or as the ARGB hex that Name gives for colours without a name.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomRightColor.ColorChanged, TopLeftColor.ColorChanged
         'Verifica los cambios de color
@@ -97,10 +97,10 @@ Partial Public Class Impresion
         For Each xmlNode In xmlDoc("configuration")("Usuario")
             If xmlNode.Name = "add" Then
                 If xmlNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = Color.FromName(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If xmlNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = Color.FromName(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(xmlNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
