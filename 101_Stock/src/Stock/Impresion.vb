@@ -121,6 +121,8 @@ Partial Public Class Impresion
         Dim xmlDoc As New System.Xml.XmlDocument
         xmlDoc.Load(xmlFile.FullName)
         Dim xmlNode As XmlNode
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
         ' Only existing "add" entries are rewritten; if a key is absent, that colour is not saved.
         For Each xmlNode In xmlDoc("configuration")("Usuario")
             If xmlNode.Name = "add" Then
