@@ -260,9 +260,12 @@ Partial Public Class Impresion
             PrintDialog1.AllowSomePages = True
             If PrintDialog1.ShowDialog = DialogResult.OK Then
                 reporte.PrintOptions.PrinterName = PrintDialog1.PrinterSettings.PrinterName
-                ' Prints one copy, not collated, with start and end page 0. Only the printer name
-                ' is taken from the dialog.
-                reporte.PrintToPrinter(1, False, 0, 0)
+                ' Copies, collation and page range are taken from the dialog; pages 0 to 0 print all.
+                If PrintDialog1.PrinterSettings.PrintRange = PrintRange.SomePages Then
+                    reporte.PrintToPrinter(PrintDialog1.PrinterSettings.Copies, PrintDialog1.PrinterSettings.Collate, PrintDialog1.PrinterSettings.FromPage, PrintDialog1.PrinterSettings.ToPage)
+                Else
+                    reporte.PrintToPrinter(PrintDialog1.PrinterSettings.Copies, PrintDialog1.PrinterSettings.Collate, 0, 0)
+                End If
             End If
         End If
     End Sub
