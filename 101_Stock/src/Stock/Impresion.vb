@@ -267,6 +267,7 @@ Partial Public Class Impresion
                     reporte.PrintToPrinter(PrintDialog1.PrinterSettings.Copies, PrintDialog1.PrinterSettings.Collate, 0, 0)
                 End If
             End If
+            reporte.Close() : reporte.Dispose()
         End If
     End Sub
 
