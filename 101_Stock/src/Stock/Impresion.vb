@@ -335,6 +335,7 @@ Partial Public Class Impresion
                     TextBox9.Text = fProducto.TextBox1.Text
                     TextBox10.Text = funcion.Descripcion_Tabla("DESPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo)
                     fProducto.TextBox1.Focus()
+                    fProducto.Dispose()
                 End If
                 e.Handled = True
             Case 0
