@@ -138,13 +138,12 @@ Partial Public Class Impresion
     End Sub
 
     Private Sub Salir(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        ' Escape pressed in any control reaches here because KeyPreview is on. End stops the whole
-        ' application at once without raising Closing, so colours changed in this session are not
-        ' saved.
+        ' Escape pressed in any control reaches here because KeyPreview is on. Yes closes this form
+        ' only, and Closing saves the colours.
         Select Case Asc(e.KeyChar)
             Case Keys.Escape
                 If MsgBox("¿Desea cancelar la carga y Salir?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Impresión de Código de Barra") = MsgBoxResult.Yes Then
-                    End
+                    Me.Close()
                 End If
         End Select
     End Sub
