@@ -74,8 +74,8 @@ Public Class Impresion
         xml.Load(file.FullName)
         For Each nodo As System.Xml.XmlNode In xml("configuration")("Usuario")
             If nodo.Name = "add" Then
-                If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then Me.TopLeftColor.Color = System.Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
-                If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then Me.BottomRightColor.Color = System.Drawing.Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
             End If
         Next
     End Sub
