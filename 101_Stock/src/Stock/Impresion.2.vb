@@ -99,6 +99,7 @@ Public Class Impresion
         Dim file As New System.IO.FileInfo(path & "\OndaNet.xml")
         xml = New System.Xml.XmlDocument()
         xml.Load(file.FullName)
+        Color1 = TopLeftColor.Color.Name.ToString : Color2 = BottomRightColor.Color.Name.ToString
         For Each nodo As System.Xml.XmlNode In xml("configuration")("Usuario")
             If nodo.Name = "add" Then
                 If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then nodo.Attributes.GetNamedItem("value").Value = Color1
