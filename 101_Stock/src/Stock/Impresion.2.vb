@@ -226,7 +226,9 @@ Public Class Impresion
 
                 If (PrintDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
                     reporte.PrintOptions.PrinterName = PrintDialog1.PrinterSettings.PrinterName
-                    reporte.PrintToPrinter(1, False, 0, 0)
+                    With PrintDialog1.PrinterSettings
+                        If .PrintRange = System.Drawing.Printing.PrintRange.SomePages Then reporte.PrintToPrinter(.Copies, .Collate, .FromPage, .ToPage) Else reporte.PrintToPrinter(.Copies, .Collate, 0, 0)
+                    End With
                 End If
                 reporte.Close() : reporte.Dispose()
             End If
@@ -244,7 +246,9 @@ Public Class Impresion
 
                 If (PrintDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
                     reporte.PrintOptions.PrinterName = PrintDialog1.PrinterSettings.PrinterName
-                    reporte.PrintToPrinter(1, False, 0, 0)
+                    With PrintDialog1.PrinterSettings
+                        If .PrintRange = System.Drawing.Printing.PrintRange.SomePages Then reporte.PrintToPrinter(.Copies, .Collate, .FromPage, .ToPage) Else reporte.PrintToPrinter(.Copies, .Collate, 0, 0)
+                    End With
                 End If
                 reporte.Close() : reporte.Dispose()
             End If
@@ -262,7 +266,9 @@ Public Class Impresion
 
                 If (PrintDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
                     reporte.PrintOptions.PrinterName = PrintDialog1.PrinterSettings.PrinterName
-                    reporte.PrintToPrinter(1, False, 0, 0)
+                    With PrintDialog1.PrinterSettings
+                        If .PrintRange = System.Drawing.Printing.PrintRange.SomePages Then reporte.PrintToPrinter(.Copies, .Collate, .FromPage, .ToPage) Else reporte.PrintToPrinter(.Copies, .Collate, 0, 0)
+                    End With
                 End If
                 reporte.Close() : reporte.Dispose()
             End If
