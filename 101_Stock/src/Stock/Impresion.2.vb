@@ -725,7 +725,7 @@ Public Class Impresion
     Private Sub txtFocus_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFocus.GotFocus
 
 
-        If txtFocus.Text = "linea" Then txtFocus.Text = "agregarNuevoDetalle()" : agregarDetalle() : TextBox9.Focus()
+        If txtFocus.Text = "linea" Then txtFocus.Text = "agregarNuevoDetalle()" : agregarDetalle() : If txtFocus.Text <> "nolimpia" Then TextBox9.Focus()
         If txtFocus.Text = "agregarNuevoDetalle()" Then agregarNuevoDetalle() : TextBox9.Focus()
         If txtFocus.Text = "nolimpiar" Then TextBox9.Focus()
     End Sub
