@@ -680,6 +680,8 @@ Partial Public Class Impresion
                 EstadoDetalle = 0
                 MakeTotales()
             Else
+                Me.Linea = 0
+                EstadoDetalle = 0
                 dgDetalle.UnSelect(dgDetalle.CurrentRowIndex)
                 TextBox9.Focus()
             End If
