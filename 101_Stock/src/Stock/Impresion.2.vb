@@ -668,6 +668,8 @@ Public Class Impresion
 
                 MakeTotales()
             Else
+                Me.Linea = 0
+                EstadoDetalle = 0
                 dgDetalle.UnSelect(dgDetalle.CurrentRowIndex)
                 TextBox9.Focus()
             End If
