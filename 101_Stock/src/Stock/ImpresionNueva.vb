@@ -785,6 +785,8 @@ Partial Public Class ImpresionNueva
                 EstadoDetalle = 0
                 MakeTotales()
             Else
+                Linea = 0
+                EstadoDetalle = 0
                 dgDetalle.UnSelect(dgDetalle.CurrentRowIndex)
                 TextBox9.Focus()
             End If
