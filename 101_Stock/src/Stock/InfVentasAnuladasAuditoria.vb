@@ -25,7 +25,7 @@ Partial Public Class InfVentasAnuladasAuditoria
 
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
-        ' Colours are kept by name because Configuraciones restores them with Color.FromName.
+        ' Colours are kept by name because Configuraciones restores them with Funcion.AColor.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -81,10 +81,10 @@ Partial Public Class InfVentasAnuladasAuditoria
                     End If
                 End If
                 If nodx.Attributes.GetNamedItem("key").Value = "RangoModuloSistemaColor1" Then
-                    TopLeftColor.Color() = System.Drawing.Color.FromName(nodx.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color() = Global.Funcion.Funcion.AColor(nodx.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodx.Attributes.GetNamedItem("key").Value = "RangoModuloSistemaColor2" Then
-                    BottomRightColor.Color() = System.Drawing.Color.FromName(nodx.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color() = Global.Funcion.Funcion.AColor(nodx.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
