@@ -570,9 +570,10 @@ Namespace stock
             f1.ShowDialog()
             If f1.DialogResult = Windows.Forms.DialogResult.Yes Then
 
+                nomImpresora = ""
                 Try
                     ' The printer comes from the last row returned for this voucher type, machine,
-                    ' company and branch. Errors are swallowed and leave nomImpresora unchanged.
+                    ' company and branch. Errors are swallowed and leave nomImpresora empty.
                     dr = sentdetpc.Ultimo(TextBox3.Tag, IpMaquinaImp, EmpCodigo, SucCodigo)
                     Try
                         While dr.Read
@@ -584,8 +585,6 @@ Namespace stock
                     End Try
                 Catch ex As Exception
                 End Try
-                ' nomImpresora is not a local, so if the lookup fails or returns no row, the name
-                ' from an earlier print is used.
                 If nomImpresora = "" Then
                     Mensaje("No ha seleccionado una impresora")
                     f1.Dispose()
