@@ -613,6 +613,8 @@ Namespace stock
             For c As Integer = 0 To 1  'Imprimir
                 oRpt.PrintToPrinter(1, False, 0, 0)
             Next c
+            oRpt.Close()
+            oRpt.Dispose()
 
 
         End Sub
