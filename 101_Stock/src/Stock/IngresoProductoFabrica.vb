@@ -574,9 +574,9 @@ Partial Public Class IngresoProductoFabrica
             TextBox6.DataBindings.Clear()
             Label13.DataBindings.Clear()
 
-            Label13.DataBindings.Add(New Binding("Text", ds, "DESMONEDA"))
-            TextBox6.DataBindings.Add(New Binding("Text", ds, "NUMMONEDA"))
-            TextBox6.DataBindings.Add(New Binding("Tag", ds, "CODMONEDA"))
+            Label13.DataBindings.Add(New Binding("Text", ds, "Table.DESMONEDA"))
+            TextBox6.DataBindings.Add(New Binding("Text", ds, "Table.NUMMONEDA"))
+            TextBox6.DataBindings.Add(New Binding("Tag", ds, "Table.CODMONEDA"))
 
             ' Binding and then clearing copies the values into the controls without leaving them
             ' tied to ds.
