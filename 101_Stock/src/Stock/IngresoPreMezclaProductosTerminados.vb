@@ -82,10 +82,10 @@ Partial Public Class IngresoPreMezclaProductosTerminados
         For Each n In xmlDoc("configuration")("Usuario")
             If n.Name = "add" Then
                 If n.Attributes.GetNamedItem("key").Value = Me.Name.ToString() & "Color1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(n.Attributes.GetNamedItem("value").Value.ToString())
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(n.Attributes.GetNamedItem("value").Value.ToString())
                 End If
                 If n.Attributes.GetNamedItem("key").Value = Me.Name.ToString() & "Color2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(n.Attributes.GetNamedItem("value").Value.ToString())
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(n.Attributes.GetNamedItem("value").Value.ToString())
                 End If
             End If
         Next
