@@ -58,10 +58,10 @@ Partial Public Class IngresoProductosDerivados2_0
 		For Each ls In doc("configuration")("Usuario")
 
 			If ls.Name = "add" Then
-				If ls.Attributes.GetNamedItem("key").Value = "MadreColor1" Then
+				If ls.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
 					TopLeftColor.Color = Color.FromName(ls.Attributes.GetNamedItem("value").Value.ToString)
 				End If
-				If ls.Attributes.GetNamedItem("key").Value = "MadreColor2" Then
+				If ls.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
 					BottomRightColor.Color = Color.FromName(ls.Attributes.GetNamedItem("value").Value.ToString)
 				End If
 			End If
@@ -88,9 +88,8 @@ Partial Public Class IngresoProductosDerivados2_0
 		Dim myNode As XmlNode
 		For Each myNode In doc("configuration")("Usuario")
 			If myNode.Name = "add" Then
-				' Keys are built from the form's Name, so they match the MadreColor keys read in
-				' Configuraciones only when Name is "Madre". Only existing "add" nodes are
-				' updated, and no missing key is created.
+				' Keys are built from the form's Name, as Configuraciones reads them. Only existing
+				' "add" nodes are updated, and no missing key is created.
 				If myNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
 					myNode.Attributes.GetNamedItem("value").Value = Color1
 				End If
