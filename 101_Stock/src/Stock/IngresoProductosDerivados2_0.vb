@@ -59,10 +59,10 @@ Partial Public Class IngresoProductosDerivados2_0
 
 			If ls.Name = "add" Then
 				If ls.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-					TopLeftColor.Color = Color.FromName(ls.Attributes.GetNamedItem("value").Value.ToString)
+					TopLeftColor.Color = Global.Funcion.Funcion.AColor(ls.Attributes.GetNamedItem("value").Value.ToString)
 				End If
 				If ls.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-					BottomRightColor.Color = Color.FromName(ls.Attributes.GetNamedItem("value").Value.ToString)
+					BottomRightColor.Color = Global.Funcion.Funcion.AColor(ls.Attributes.GetNamedItem("value").Value.ToString)
 				End If
 			End If
 		Next
