@@ -67,8 +67,8 @@ Partial Public Class IngresoPastaProductosTerminados
     End Sub
 
     ''' <summary>
-    ''' This reads the MadreColor1 and MadreColor2 entries from ElriVo.xml in the folder of the
-    ''' executing assembly.
+    ''' This reads the entries named after the form plus Color1 and Color2 from ElriVo.xml in the
+    ''' folder of the executing assembly.
     ''' </summary>
     Private Sub Configuraciones()
         Dim source = Assembly.GetExecutingAssembly
@@ -86,12 +86,12 @@ Partial Public Class IngresoPastaProductosTerminados
         ' loop throws. An "add" node without a key attribute also throws.
         For Each nodo In doc("configuration")("Usuario")
             If nodo.Name = "add" Then
-                If nodo.Attributes.GetNamedItem("key").Value = "MadreColor1" Then
+                If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
                     ' Color.FromName does not throw on an unknown name. It returns a colour with
                     ' an ARGB value of 0.
                     TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
-                If nodo.Attributes.GetNamedItem("key").Value = "MadreColor2" Then
+                If nodo.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
                     BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
