@@ -28,6 +28,7 @@ Partial Public Class IngresoPreMezclaProductosTerminados
                     End If
 
                     nomImpresora = ""
+                    Dim huboError As Boolean = False
                     Try
                         nomImpresora = funcion.Descripcion_Tabla("IMPRESORA",
                                                                 "DETPC",
@@ -58,6 +59,7 @@ Partial Public Class IngresoPreMezclaProductosTerminados
 
                     Catch
                         Mensaje("A ocurrido un error con el nombre de impresora y el último número de comprobante", WinPopup1)
+                        huboError = True
                         nomImpresora = ""
                         TextBox3.Tag = 0
                         TextBox3.Text = ""
@@ -65,7 +67,9 @@ Partial Public Class IngresoPreMezclaProductosTerminados
                         TextBox4.Text = ""
 
                     Finally
-                        If TextBox4.Text = "" Then
+                        If huboError Then
+                            TextBox3.Focus()
+                        ElseIf TextBox4.Text = "" Then
                             Mensaje("Este comprobante no tiene un rango de número asignado", WinPopup1)
                             nomImpresora = ""
                             TextBox3.Tag = 0
