@@ -26,6 +26,7 @@ Partial Public Class IngresoProductoFabrica
                     Exit Sub
                 End If
                 nomImpresora = ""
+                Dim huboError As Boolean = False
                 Try
 
                     nomImpresora = funcion.Descripcion_Tabla("IMPRESORA", "DETPC", "CODSUCURSAL = " & codSucursalPertenece &
@@ -49,6 +50,7 @@ Partial Public Class IngresoProductoFabrica
 
                 Catch
                     Mensaje("A ocurrido un error con el nombre de impresora y el último número de comprobante", WinPopup1)
+                    huboError = True
                     nomImpresora = ""
                     TextBox3.Tag = 0
                     TextBox3.Text = ""
@@ -56,7 +58,9 @@ Partial Public Class IngresoProductoFabrica
                     TextBox4.Text = ""
                 Finally
                     'Consultamos si la maquina tiene definida alguna impresora
-                    If TextBox4.Text = "" Then
+                    If huboError Then
+                        TextBox3.Focus()
+                    ElseIf TextBox4.Text = "" Then
                         Mensaje("Este comprobante no tiene un rango de número asignado", WinPopup1)
                         nomImpresora = ""
                         TextBox3.Tag = 0
