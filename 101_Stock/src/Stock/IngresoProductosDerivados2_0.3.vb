@@ -26,6 +26,7 @@ Partial Public Class IngresoProductosDerivados2_0
                 End If
 
                 nomImpresora = ""
+                Dim huboError As Boolean = False
                 Try
                     nomImpresora = funcion.Descripcion_Tabla("IMPRESORA", "DETPC", "CODSUCURSAL = " & codSucursalPertenece & " AND CODCOMPROBANTE = " & TextBox3.Tag & " AND IP", IpMaquina, EmpCodigo)
                     If funcion.Validar_Tabla_cod_string("ULTIMO", "DETPC", "CODSUCURSAL = " & codSucursalPertenece & " AND CODCOMPROBANTE = " & TextBox3.Tag & " AND IP", IpMaquina, EmpCodigo) Then
@@ -41,13 +42,16 @@ Partial Public Class IngresoProductosDerivados2_0
                     End If
                 Catch
                     Mensaje("A ocurrido un error con el nombre de impresora y el último número de comprobante", WinPopup1)
+                    huboError = True
                     nomImpresora = ""
                     TextBox3.Tag = 0
                     TextBox3.Text = ""
                     Label20.Text = ""
                     TextBox4.Text = ""
                 Finally
-                    If TextBox4.Text = "" Then
+                    If huboError Then
+                        TextBox3.Focus()
+                    ElseIf TextBox4.Text = "" Then
                         Mensaje("Este comprobante no tiene un rango de número asignado", WinPopup1)
                         nomImpresora = ""
                         TextBox3.Tag = 0
