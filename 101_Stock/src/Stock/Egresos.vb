@@ -131,11 +131,13 @@ Partial Public Class Egresos
         For Each nodo In doc("configuration")("Usuario")
             If nodo.Name = "add" Then
                 If nodo.Attributes.GetNamedItem("key").Value = "EgresoColor1" Then
+                    Color1 = nodo.Attributes.GetNamedItem("value").Value
                     Dim col1 As New System.Drawing.Color
                     col1 = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
                     TopLeftColor.Color = col1
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "EgresoColor2" Then
+                    Color2 = nodo.Attributes.GetNamedItem("value").Value
                     Dim col2 As New System.Drawing.Color
                     col2 = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
                     BottomRightColor.Color = col2
