@@ -305,8 +305,8 @@ Partial Public Class InventarioListado
         Else
             If k = System.Windows.Forms.Keys.Enter Then Me.txthastafamilia.Focus()
         End If
-        ' Fires when the character code equals Keys.Multiply (106).
-        If k = System.Windows.Forms.Keys.Multiply Then
+        ' Fires when the asterisk (42) is typed.
+        If k = 42 Then
             Buscar_Tabla("FAMILIA", "DESFAMILIA", "CODFAMILIA", "NUMFAMILIA", "Buscar Familia", "", "", "", "", "", "", "", "", "", "", "", "")
             ' A nonzero key means a row was chosen. Tag takes the key, Text takes the visible
             ' number and the label takes the description.
@@ -329,7 +329,7 @@ Partial Public Class InventarioListado
         Else
             If k = System.Windows.Forms.Keys.Enter Then Me.txtdesderubro.Focus()
         End If
-        If k = System.Windows.Forms.Keys.Multiply Then
+        If k = 42 Then
             Buscar_Tabla("FAMILIA", "DESFAMILIA", "CODFAMILIA", "NUMFAMILIA", "Buscar Familia", "", "", "", "", "", "", "", "", "", "", "", "")
             If Campo_clave_tablas <> 0 Then
                 txthastafamilia.Tag = Campo_clave_tablas
@@ -351,7 +351,7 @@ Partial Public Class InventarioListado
         Else
             If k = System.Windows.Forms.Keys.Enter Then Me.txthastaproducto.Focus()
         End If
-        If k = System.Windows.Forms.Keys.Multiply Then
+        If k = 42 Then
             ' The product lookup adds the original code and entry-date columns. CONVERT style 103
             ' shows the date as dd/mm/yyyy.
             Buscar_Tabla("PRODUCTOS", "DESPRODUCTO", "CODPRODUCTO", "CODIGOBARRA", "Buscar Productos", "", "", "", "CODIGOORIGINAL", "Código Original", "CONVERT(VARCHAR, FECHAINGRESO, 103)", "Ingreso", "", "", "", "", "")
@@ -376,7 +376,7 @@ Partial Public Class InventarioListado
         Else
             If k = System.Windows.Forms.Keys.Enter Then Me.txtdesdefamilia.Focus()
         End If
-        If k = System.Windows.Forms.Keys.Multiply Then
+        If k = 42 Then
             Buscar_Tabla("PRODUCTOS", "DESPRODUCTO", "CODPRODUCTO", "CODIGOBARRA", "Buscar Productos", "", "", "", "CODIGOORIGINAL", "Código Original", "CONVERT(VARCHAR, FECHAINGRESO, 103)", "Ingreso", "", "", "", "", "")
             If Campo_clave_tablas <> 0 Then
                 txthastaproducto.Tag = Campo_clave_tablas
@@ -393,7 +393,7 @@ Partial Public Class InventarioListado
     Private Sub Fecha1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Fecha1.KeyPress
         Dim k As Short = Asc(e.KeyChar)
         If k = System.Windows.Forms.Keys.Enter Then Me.Fecha2.Focus()
-        If k = System.Windows.Forms.Keys.Multiply Then
+        If k = 42 Then
             Mensaje(Me.Fecha1.Mensaje, Nothing)
         End If
     End Sub
@@ -402,7 +402,7 @@ Partial Public Class InventarioListado
     Private Sub Fecha2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Fecha2.KeyPress
         Dim k As Short = Asc(e.KeyChar)
         If k = System.Windows.Forms.Keys.Enter Then Me.Fecha3.Focus()
-        If k = System.Windows.Forms.Keys.Multiply Then
+        If k = 42 Then
             Mensaje(Me.Fecha2.Mensaje, Nothing)
         End If
     End Sub
@@ -414,7 +414,7 @@ Partial Public Class InventarioListado
         Else
             If k = System.Windows.Forms.Keys.Enter Then Me.txthastarubro.Focus()
         End If
-        If k = System.Windows.Forms.Keys.Multiply Then
+        If k = 42 Then
             Buscar_Tabla("RUBRO", "DESRUBRO", "CODRUBRO", "NUMRUBRO", "Buscar Rubro", "", "", "", "", "", "", "", "", "", "", "", "")
             If Campo_clave_tablas <> 0 Then
                 txtdesderubro.Tag = Campo_clave_tablas
@@ -435,7 +435,7 @@ Partial Public Class InventarioListado
         Else
             If k = System.Windows.Forms.Keys.Enter Then Me.txtdesdelinea.Focus()
         End If
-        If k = System.Windows.Forms.Keys.Multiply Then
+        If k = 42 Then
             Buscar_Tabla("RUBRO", "DESRUBRO", "CODRUBRO", "NUMRUBRO", "Buscar Rubro", "", "", "", "", "", "", "", "", "", "", "", "")
             If Campo_clave_tablas <> 0 Then
                 txthastarubro.Tag = Campo_clave_tablas
@@ -947,7 +947,7 @@ Partial Public Class InventarioListado
         Else
             If k = System.Windows.Forms.Keys.Enter Then Me.txthastalinea.Focus()
         End If
-        If k = System.Windows.Forms.Keys.Multiply Then
+        If k = 42 Then
 
             Buscar_Tabla("LINEA", "DESLINEA", "CODLINEA", "NUMLINEA", "Buscar Linea", "", "", "", "", "", "", "", "", "", "", "", "")
             If Campo_clave_tablas <> 0 Then
@@ -970,7 +970,7 @@ Partial Public Class InventarioListado
         Else
             If k = System.Windows.Forms.Keys.Enter Then Me.txtdesdeinventario.Focus()
         End If
-        If k = System.Windows.Forms.Keys.Multiply Then
+        If k = 42 Then
 
             Buscar_Tabla("LINEA", "DESLINEA", "CODLINEA", "NUMLINEA", "Buscar Linea", "", "", "", "", "", "", "", "", "", "", "", "")
             If Campo_clave_tablas <> 0 Then
@@ -993,7 +993,7 @@ Partial Public Class InventarioListado
         Else
             If k = System.Windows.Forms.Keys.Enter Then Me.txthastainventario.Focus()
         End If
-        If k = System.Windows.Forms.Keys.Multiply Then
+        If k = 42 Then
 
             ' Inventory and opening lookups fill no description label. Only the number is shown.
             Buscar_Tabla("INVENTARIO", "FECHAINVENTARIO", "CODINVENTARIO", "NUMINVENTARIO", "Buscar Inventario", "", "", "", "", "", "", "", "", "", "", "", "")
@@ -1015,7 +1015,7 @@ Partial Public Class InventarioListado
         Else
             If k = System.Windows.Forms.Keys.Enter Then Me.txtdesdeapertura.Focus()
         End If
-        If k = System.Windows.Forms.Keys.Multiply Then
+        If k = 42 Then
 
             Buscar_Tabla("INVENTARIO", "FECHAINVENTARIO", "CODINVENTARIO", "NUMINVENTARIO", "Buscar Inventario", "", "", "", "", "", "", "", "", "", "", "", "")
             If Campo_clave_tablas <> 0 Then
@@ -1036,7 +1036,7 @@ Partial Public Class InventarioListado
         Else
             If k = System.Windows.Forms.Keys.Enter Then Me.txthastaapertura.Focus()
         End If
-        If k = System.Windows.Forms.Keys.Multiply Then
+        If k = 42 Then
 
             Buscar_Tabla("APERTURACIERREINVENTARIOCAB", "FECHAINICIO", "CODINVENTARIOAPERTURA", "NUMAPERTURA", "Buscar Apertura", "", "", "", "", "", "", "", "", "", "", "", "")
             If Campo_clave_tablas <> 0 Then
@@ -1058,7 +1058,7 @@ Partial Public Class InventarioListado
             ' Enter on the last range field moves to Mostrar instead of wrapping round.
             If k = System.Windows.Forms.Keys.Enter Then Me.cmdMostrar.Focus()
         End If
-        If k = System.Windows.Forms.Keys.Multiply Then
+        If k = 42 Then
 
             Buscar_Tabla("APERTURACIERREINVENTARIOCAB", "FECHAINICIO", "CODINVENTARIOAPERTURA", "NUMAPERTURA", "Buscar Apertura", "", "", "", "", "", "", "", "", "", "", "", "")
             If Campo_clave_tablas <> 0 Then
@@ -1305,7 +1305,7 @@ Partial Public Class InventarioListado
         ' Enter goes to the hasta time picker. The Down arrow below skips the picker and goes
         ' straight to products.
         If k = System.Windows.Forms.Keys.Enter Then Me.dtphastagrabacion.Focus()
-        If k = System.Windows.Forms.Keys.Multiply Then
+        If k = 42 Then
             Mensaje(Me.Fecha4.Mensaje, Nothing)
         End If
     End Sub
@@ -1345,7 +1345,7 @@ Partial Public Class InventarioListado
         Dim k As Short = Asc(e.KeyChar)
         ' Enter from Fecha3 goes to its time picker before Fecha4.
         If k = System.Windows.Forms.Keys.Enter Then Me.dtpdesdegrabacion.Focus()
-        If k = System.Windows.Forms.Keys.Multiply Then
+        If k = 42 Then
             Mensaje(Me.Fecha4.Mensaje, Nothing)
         End If
     End Sub
@@ -1397,13 +1397,13 @@ Partial Public Class InventarioListado
     Private Sub dtpdesdegrabacion_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles dtpdesdegrabacion.KeyPress
         Dim k As Short = Asc(e.KeyChar)
         If k = System.Windows.Forms.Keys.Enter Then Me.Fecha4.Focus()
-        If k = System.Windows.Forms.Keys.Multiply Then
+        If k = 42 Then
         End If
     End Sub
     Private Sub dtphastagrabacion_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles dtphastagrabacion.KeyPress
         Dim k As Short = Asc(e.KeyChar)
         If k = System.Windows.Forms.Keys.Enter Then Me.txtdesdeproducto.Focus()
-        If k = System.Windows.Forms.Keys.Multiply Then
+        If k = 42 Then
             Mensaje(Me.Fecha4.Mensaje, Nothing)
         End If
     End Sub
