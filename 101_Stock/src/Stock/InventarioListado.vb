@@ -668,9 +668,10 @@ Partial Public Class InventarioListado
             condiciones = condiciones & "AND I.FECHAINVENTARIO <= CAST('" & TextoSql(Fecha2.FechaCadena) & "' AS DATETIME) "
         End If
 
-        ' Recording dates use fechahoradesde and fechahorahasta. Those are refreshed only in the
-        ' pickers' Validated handlers, so they hold whatever Fecha3 or Fecha4 showed when focus
-        ' last left the matching picker.
+        ' Recording dates use fechahoradesde and fechahorahasta, joined here from Fecha3 or Fecha4
+        ' and the matching picker's time, as the pickers' Validated handlers also do.
+        If Me.Fecha3.Text.Replace("/", "").Trim <> "" Then fechahoradesde = Me.Fecha3.Text + " " & dtpdesdegrabacion.Text
+        If Me.Fecha4.Text.Replace("/", "").Trim <> "" Then fechahorahasta = Me.Fecha4.Text + " " & dtphastagrabacion.Text
         If Me.Fecha3.Text.Replace("/", "").Trim.Length <> 0 And Me.Fecha4.Text.Replace("/", "").Trim.Length <> 0 Then
             condiciones = condiciones & "AND ID.FECGRA >= CAST('" & TextoSql(fechahoradesde) & "' AS DATETIME) AND ID.FECGRA <= CAST('" & TextoSql(fechahorahasta) & "' AS DATETIME) "
         End If
