@@ -808,7 +808,7 @@ Partial Public Class InventarioListado
     End Function
 
     Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtdesdefamilia.Validated
-        Mensaje(funcion.descripcion_rango(txtdesderubro, lbldesderubro, "CODIGOBARRA", "PRODUCTOS", "DESPRODUCTO", EmpCodigo), Nothing)
+        Mensaje(funcion.descripcion_rango(txtdesdefamilia, lbldesdefamilia, "NUMFAMILIA", "FAMILIA", "DESFAMILIA", EmpCodigo), Nothing)
     End Sub
 
     Private Sub TextBox7_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtdesdeproducto.Validated
