@@ -1347,7 +1347,7 @@ Partial Public Class InventarioListado
         ' Enter from Fecha3 goes to its time picker before Fecha4.
         If k = System.Windows.Forms.Keys.Enter Then Me.dtpdesdegrabacion.Focus()
         If k = 42 Then
-            Mensaje(Me.Fecha4.Mensaje, Nothing)
+            Mensaje(Me.Fecha3.Mensaje, Nothing)
         End If
     End Sub
 
