@@ -488,7 +488,10 @@ Partial Public Class Inventario
         EstadoDetalle = 2
     End Sub
 
+    Private detalleAgregado As Boolean
+
     Public Sub agregarDetalle() 'Nuevo Detalle'
+        detalleAgregado = False
         If TextBox9.Text.Length = 0 Then
             Dim Sms = "Debe cargar un Producto... !!"
             MsgBox(Sms, MsgBoxStyle.Critical, "Mensaje")
@@ -508,6 +511,7 @@ Partial Public Class Inventario
             TextBox9.Focus()
             Exit Sub
         End If
+        detalleAgregado = True
         MakeDataSet()
         MakeDataStyle()
         Try
@@ -551,14 +555,16 @@ Partial Public Class Inventario
 
     ''' <summary>
     ''' txtFocus works as a command slot: its text names the action to run when it receives focus.
-    ''' "linea" adds the typed line and then rewrites the text, so the second check below also runs
-    ''' in this same call and clears the entry fields.
+    ''' "linea" adds the typed line and, when it was added, rewrites the text, so the second check below
+    ''' also runs in this same call and clears the entry fields.
     ''' </summary>
     Private Sub txtFocus_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFocus.GotFocus
         If txtFocus.Text = "linea" Then 'Agrega un detalle al grilla'
             agregarDetalle()
-            txtFocus.Text = "agregarNuevoDetalle()"
-            txtFocus.Focus()
+            If detalleAgregado Then
+                txtFocus.Text = "agregarNuevoDetalle()"
+                txtFocus.Focus()
+            End If
         End If
         If txtFocus.Text = "agregarNuevoDetalle()" Then
             agregarNuevoDetalle()
