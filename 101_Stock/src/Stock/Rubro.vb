@@ -453,6 +453,8 @@ Partial Public Class Rubro
         Buscar_Tabla_Ultimo("RUBRO", "DESRUBRO", "CODRUBRO", "NUMRUBRO", "Buscar Tipo de Prenda", "", "", "", "", "", "", "", "", "", "", "")
         ' Zero means the search closed without a choice, so the boxes and position stay unchanged.
         If Campo_clave_tablas <> 0 Then
+            CargarDatos = True
+            VerificarDatos()
             TextBox1.Text = Campo_clave_tablas
             AsignarDataBindsBuscar(CLng(Campo_clave_tablas))
             Dim i As Integer = 0
@@ -464,7 +466,10 @@ Partial Public Class Rubro
                     Exit For
                 End If
             Next
-            Me.BindingContext(ds, "table").Position = i - 1
+            Me.BindingContext(ds, "Table").Position = i - 1
+            If i > Conta Then
+                AsignarDataBinds(ds)
+            End If
         End If
     End Sub
 
