@@ -531,7 +531,7 @@ Partial Public Class ListadoPedidos
     End Sub
 
     Private Sub txtMonedaHasta_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMonedaHasta.Validated
-        Mensaje(funcion.descripcion_rango(txtMonedaHasta, lblMonedaHasta, "NUMVENTA", "VENTAS", "CONVERT(VARCHAR(10),FECHAVENTA,103)", EmpCodigo))
+        Mensaje(funcion.descripcion_rango(txtMonedaHasta, lblMonedaHasta, "NUMMONEDA", "MONEDA", "DESMONEDA", EmpCodigo))
     End Sub
 
     Private Sub FechaDesde_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles FechaDesde.KeyDown
