@@ -145,6 +145,7 @@ Partial Public Class MDIStock2
         Else
             Dim form As New frmPendientesDeEnvios
             form.ShowDialog()
+            form.Dispose()
         End If
     End Sub
 
@@ -212,11 +213,13 @@ Partial Public Class MDIStock2
         ' The same form handles both annul and inutilize; only the constructor flag differs.
         Dim frm As New AnularRemision(False)
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub InutilizarRemisiónToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InutilizarRemisiónToolStripMenuItem.Click
         Dim frm As New AnularRemision(True)
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub AcercaDEToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AcercaDEToolStripMenuItem.Click
