@@ -51,6 +51,7 @@ Partial Public Class MDIStock2
                 MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
             End If
             sent.ShowDialog()
+            sent.Dispose()
         Else
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
         End If
@@ -64,6 +65,7 @@ Partial Public Class MDIStock2
                 MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
             End If
             sent.ShowDialog()
+            sent.Dispose()
         Else
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
         End If
@@ -77,6 +79,7 @@ Partial Public Class MDIStock2
                 MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
             End If
             sent.ShowDialog()
+            sent.Dispose()
         Else
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
         End If
@@ -90,6 +93,7 @@ Partial Public Class MDIStock2
                 MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
             End If
             sent.ShowDialog()
+            sent.Dispose()
         Else
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
         End If
@@ -103,6 +107,7 @@ Partial Public Class MDIStock2
                 MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
             End If
             sent.ShowDialog()
+            sent.Dispose()
         Else
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
         End If
@@ -116,6 +121,7 @@ Partial Public Class MDIStock2
                 MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
             End If
             sent.ShowDialog()
+            sent.Dispose()
         Else
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
         End If
@@ -174,6 +180,7 @@ Partial Public Class MDIStock2
             End If
             sent.Tag = 1
             sent.ShowDialog()
+            sent.Dispose()
         Else
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
         End If
