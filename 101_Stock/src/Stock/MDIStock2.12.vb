@@ -99,12 +99,14 @@ Partial Public Class MDIStock2
     Private Sub ToolStripMenuItem12_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem12.Click
         Dim entrar As New AcercaDe
         entrar.ShowDialog()
+        entrar.Dispose()
     End Sub
 
     Private Sub SistemaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SistemaToolStripMenuItem.Click
         Dim entrar As New ConfiguracionSistema
         If UsuNivel = 1 Then
             entrar.ShowDialog()
+            entrar.Dispose()
         End If
     End Sub
 
@@ -126,6 +128,7 @@ Partial Public Class MDIStock2
             Exit Sub
         End If
         entrar.ShowDialog()
+        entrar.Dispose()
     End Sub
 
     Private Sub EjecutarScriptToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EjecutarScriptToolStripMenuItem.Click
