@@ -67,6 +67,7 @@ Partial Public Class MDIStock2
         End If
         SentExoneraciones.Tag = 2
         SentExoneraciones.ShowDialog()
+        SentExoneraciones.Dispose()
     End Sub
     Private Sub VentasCuotasToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles VentasCuotasToolStripMenuItem.Click
         Dim FechaSistema As String = Now.ToShortDateString
@@ -115,6 +116,7 @@ Partial Public Class MDIStock2
         ModuloCodigo = "Ventas Cuotas"
         SentVentsCuotas.Tag = 2
         SentVentsCuotas.ShowDialog()
+        SentVentsCuotas.Dispose()
 
     End Sub
 
@@ -173,6 +175,7 @@ Partial Public Class MDIStock2
         If sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", SentDevVentas.cmdAnterior, SentDevVentas.cmdPrimero, SentDevVentas.cmdSiguiente, SentDevVentas.cmdUltimo, SentDevVentas.cmdEliminar, SentDevVentas.cmdBuscar, SentDevVentas.cmdNuevo, SentDevVentas.cmdModificar, EmpCodigo) = False Then
             MsgBox("Usuario no tiene Permiso", vbInformation, "Error")
         End If
+        SentDevVentas.Dispose()
 
     End Sub
     Private Sub RecetaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RecetaToolStripMenuItem.Click
@@ -229,6 +232,7 @@ Partial Public Class MDIStock2
         If sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", SentDevCompra.cmdAnterior, SentDevCompra.cmdPrimero, SentDevCompra.cmdSiguiente, SentDevCompra.cmdUltimo, SentDevCompra.cmdEliminar, SentDevCompra.cmdBuscar, SentDevCompra.cmdNuevo, SentDevCompra.cmdModificar, EmpCodigo) = False Then
             MsgBox("Usuario no tiene Permiso", vbInformation, "Error")
         End If
+        SentDevCompra.Dispose()
 
     End Sub
     Private Sub PedidosNorvodorMovilToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PedidosNorvodorMovilToolStripMenuItem.Click
@@ -280,6 +284,7 @@ Partial Public Class MDIStock2
 
         Dim PresupuestoLordalix As New PresupuestoLordalix
         PresupuestoLordalix.ShowDialog()
+        PresupuestoLordalix.Dispose()
 
     End Sub
 
