@@ -110,6 +110,7 @@ Partial Public Class MDIStock2
             ' This option shows the form modally and applies no button permissions, so its buttons
             ' keep their designer state once access is granted.
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 #End Region
@@ -190,6 +191,7 @@ Partial Public Class MDIStock2
             ' Tag is set before ShowDialog so the form can read it while it is open.
             frm.Tag = 2
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 #End Region
@@ -210,6 +212,7 @@ Partial Public Class MDIStock2
                 MsgBox("Usuario no tiene Permiso", MsgBoxStyle.Information, "Error")
             End If
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 #End Region
