@@ -345,6 +345,32 @@ Public Class TablasTests
         End Using
     End Sub
 
+    ''' <summary>Linea: the line picked in Buscar, not the one shown before, is the one Eliminar deletes.</summary>
+    <Fact>
+    Public Sub Linea_EliminaLaLineaElegidaEnBuscar()
+        Valor("INSERT INTO LINEA (CODLINEA, CODEMPRESA, NUMLINEA, DESLINEA) VALUES (8801, 1, 'L1', 'ZZ PRIMERA'), (8802, 1, 'L2', 'AA ELEGIDA')")
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim l = CType(Sesion.Pulsar("PRODUCTO2ToolStripMenuItem"), Linea)
+            ' The search lists by description, so its first row, which a click takes, is the line L2.
+            Using reloj As New Timer With {.Interval = 200}
+                AddHandler reloj.Tick, Sub()
+                                           For Each buscador As BuscadoresGrilla In Application.OpenForms.OfType(Of BuscadoresGrilla).ToArray()
+                                               GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(buscador.Controls.Find("dgResultado", True).Single, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
+                                               buscador.Close()
+                                           Next
+                                       End Sub
+                reloj.Start()
+                l.cmdBuscar.PerformClick()
+            End Using
+            Assert.Equal("L2", l.TextBox1.Text)
+            Confirmando(l.cmdEliminar)
+            Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM LINEA WHERE CODLINEA = 8802")))
+            Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM LINEA WHERE CODLINEA = 8801")))
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
     ''' <summary>
     ''' The table screens refuse a new row whose code is in use, and delete the row shown after the
     ''' question.
