@@ -583,7 +583,7 @@ Partial Public Class RangoAcumuladosPorVendedor
             End If
 
             If tecla = 13 Then TextBox13.Focus()
-            If tecla = 42 Then TextBox2.Text = funFecha()
+            If tecla = 42 Then TextBox2.Text = funFecha() : tecla = 0
         End If
         If tecla = 0 Then e.Handled = True
     End Sub
