@@ -340,7 +340,7 @@ Partial Public Class ComisionPorVendedor
 				Fecha1.AppendText("/")
 			End If
 			If tecla = 13 Then Fecha2.Focus()
-			If tecla = 42 Then Fecha1.Text = funFecha()
+			If tecla = 42 Then Fecha1.Text = funFecha() : tecla = 0
         End If
 		If tecla = 0 Then
 			e.Handled = True
