@@ -344,6 +344,7 @@ Public Class Impresion
                 TextBox9.Text = MiProducto.TextBox1.Text
                 TextBox10.Text = miFuncion.Descripcion_Tabla("DESPRODUCTO", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo)
                 MiProducto.TextBox1.Focus()
+                MiProducto.Dispose()
             End If
             e.Handled = True
         End If
