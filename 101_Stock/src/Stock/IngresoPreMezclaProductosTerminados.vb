@@ -523,9 +523,9 @@ Partial Public Class IngresoPreMezclaProductosTerminados
             Ds = funcion.Predeterminado("CODMONEDA", "NUMMONEDA", "DESMONEDA", "MONEDA", Principal.EmpCodigo, "PRIORIDAD")
             TextBox6.DataBindings.Clear()
             Me.Label13.DataBindings.Clear()
-            Me.Label13.DataBindings.Add(New System.Windows.Forms.Binding("Text", Ds, "DESMONEDA")) 'Descripcion
-            TextBox6.DataBindings.Add(New System.Windows.Forms.Binding("Text", Ds, "NUMMONEDA"))
-            TextBox6.DataBindings.Add(New Binding("Tag", Ds, "CODMONEDA"))
+            Me.Label13.DataBindings.Add(New System.Windows.Forms.Binding("Text", Ds, "Table.DESMONEDA")) 'Descripcion
+            TextBox6.DataBindings.Add(New System.Windows.Forms.Binding("Text", Ds, "Table.NUMMONEDA"))
+            TextBox6.DataBindings.Add(New Binding("Tag", Ds, "Table.CODMONEDA"))
             TextBox6.DataBindings.Clear()
             Me.Label13.DataBindings.Clear()
             Call DecimalMoneda()
