@@ -561,9 +561,9 @@ Partial Public Class IngresoProductosDerivados2_0
 
 			' Binding and then clearing copies the first row's values into the controls and leaves
 			' them unbound.
-			Label13.DataBindings.Add(New Binding("Text", DsMonedas, "DESMONEDA"))
-			TextBox6.DataBindings.Add(New Binding("Text", DsMonedas, "NUMMONEDA"))
-			TextBox6.DataBindings.Add(New Binding("Tag", DsMonedas, "CODMONEDA"))
+			Label13.DataBindings.Add(New Binding("Text", DsMonedas, "Table.DESMONEDA"))
+			TextBox6.DataBindings.Add(New Binding("Text", DsMonedas, "Table.NUMMONEDA"))
+			TextBox6.DataBindings.Add(New Binding("Tag", DsMonedas, "Table.CODMONEDA"))
 
 			TextBox6.DataBindings.Clear()
 			Label13.DataBindings.Clear()
