@@ -44,4 +44,33 @@ Public Class InventarioTests
         Assert.Equal(0, CInt(Sql("SELECT COUNT(*) FROM INVENTARIODIFERENCIA WHERE CODDIFERENCIA = 22001")))
     End Sub
 
+    ''' <summary>
+    ''' Movimientos > Inventario: a count of one product saved reloads the screen; Nuevo then takes a line
+    ''' again and the second count is saved too.
+    ''' </summary>
+    <Fact>
+    Public Sub Inventario_TrasGrabarUnConteoNuevoAgregaLineasOtraVez()
+        Sql("IF NOT EXISTS (SELECT 1 FROM MONEDA WHERE CODMONEDA = 1) INSERT INTO MONEDA (CODMONEDA, CODEMPRESA, NUMMONEDA, DESMONEDA, DECIMALES, PRIORIDAD) VALUES (1, 1, 'GS', 'GUARANIES', 0, 1) " &
+            "INSERT INTO COTIZACION (CODMONEDA, CODEMPRESA, FECHAMOVIMIENTO, FACTORCOBRO, FACTORVENTA) VALUES (1, 1, CONVERT(DATETIME, CONVERT(VARCHAR(10), GETDATE(), 103), 103), 1, 1) " &
+            "INSERT INTO PRODUCTOS (CODPRODUCTO, CODEMPRESA, CODIGOBARRA, DESPRODUCTO, CODMONEDA, ULTIMOCOSTO, PRODUCTOACTIVO) VALUES (22201, 1, '22201', 'YERBA', 1, 1000, 1) " &
+            "INSERT INTO TIPOCOMPROBANTE (CODCOMPROBANTE, CODEMPRESA, NUMTIPOCOMPRO, DESCOMPROBANTE, ELECTRONICO) VALUES (22201, 1, 'INV22', 'INVENTARIO', 0) " &
+            "INSERT INTO DETPC (IP, CODEMPRESA, CODSUCURSAL, CODCOMPROBANTE, RANGO1, RANGO2, ULTIMO, IMPRESORA) VALUES ('001', 1, 1, 22201, 1, 9999999, 0, '')")
+        Dim evento = Sub(c As Control, metodo As String) GetType(Control).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim f = CType(Sesion.Pulsar("InventarioToolStripMenuItem"), Stock.Inventario)
+            Sesion.Cerrar(Sub()
+                              For i = 1 To 2
+                                  f.cmdNuevo.PerformClick()
+                                  f.TextBox3.Text = "INV22" : evento(f.TextBox3, "OnValidated")
+                                  f.TextBox9.Text = "22201" : evento(f.TextBox9, "OnValidated")
+                                  f.txtFocus.Text = "linea" : evento(f.txtFocus, "OnGotFocus")
+                                  f.cmdGrabar.PerformClick()
+                              Next
+                          End Sub)
+            Stock.Principal.MDI.Dispose()
+        End Using
+        Assert.Equal(2, CInt(Sql("SELECT COUNT(*) FROM INVENTARIO WHERE CODCOMPROBANTE = 22201")))
+    End Sub
+
 End Class
