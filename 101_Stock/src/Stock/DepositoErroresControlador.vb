@@ -286,16 +286,14 @@ Partial Public Class DepositoErroresControlador
 
             dtErrores.Rows.Add(rowErrores)
         Else
-            For index As Integer = 0 To dtErrores.Rows.Count - 1
-                ' Only the row that was clicked in the grid is updated.
-                If dtErrores.Rows(index) Is filaDetalle Then
-                    dtErrores.Rows(index)("CODPRODUCTO") = txtNumProducto.Tag
-                    dtErrores.Rows(index)("CODIGOBARRA") = txtNumProducto.Text.Trim
-                    dtErrores.Rows(index)("DESPRODUCTO") = lblDesproducto.Text.Trim
-                    dtErrores.Rows(index)("CANTIDAD") = Val(txtCantidad.Text.Replace(",", "."))
-                    dtErrores.Rows(index)("DESCRIPCION") = txtDescripcion.Text.Trim
-                End If
-            Next
+            ' Only the row that was clicked in the grid is updated.
+            If dtErrores.Rows.IndexOf(filaDetalle) >= 0 Then
+                filaDetalle("CODPRODUCTO") = txtNumProducto.Tag
+                filaDetalle("CODIGOBARRA") = txtNumProducto.Text.Trim
+                filaDetalle("DESPRODUCTO") = lblDesproducto.Text.Trim
+                filaDetalle("CANTIDAD") = Val(txtCantidad.Text.Replace(",", "."))
+                filaDetalle("DESCRIPCION") = txtDescripcion.Text.Trim
+            End If
         End If
         dgErrores.DataSource = dtErrores
     End Sub

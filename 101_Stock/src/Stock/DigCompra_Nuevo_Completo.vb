@@ -1406,11 +1406,7 @@ Partial Public Class DigCompra_Nuevo_Completo
                 TextBox4.Text = funcion.Descripcion_Tabla("NROTIMBRADO", "PROVEEDOR", "CODPROVEEDOR", TextBox1.Tag, EmpCodigo)
                 TextBox5.Text = funcion.Descripcion_Tabla("NUMTIPOCOMPRO", "TIPOCOMPROBANTE", "CODCOMPROBANTE = (SELECT CODCOMPROBANTE FROM COMPRAS WHERE CODCOMPRA = " & TextBox5.Tag & ") AND CODEMPRESA", EmpCodigo, EmpCodigo)
                 TextBox8.Text = funcion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox5.Text, EmpCodigo)
-                If funcion.Validar_Tabla("CODCOMPRA", "COMPRAS", "CODCOMPRA", TextBox5.Tag, EmpCodigo) <> 0 Then
-                    TextBox7.Text = funcion.Descripcion_Tabla("CONVERT(VARCHAR(10),FECHACOMPRA,103)", "COMPRAS", "CODCOMPRA", TextBox5.Tag, EmpCodigo)
-                Else
-                    TextBox7.Text = "0"
-                End If
+                TextBox7.Text = funcion.Descripcion_Tabla("CONVERT(VARCHAR(10),FECHACOMPRA,103)", "COMPRAS", "CODCOMPRA", TextBox5.Tag, EmpCodigo)
                 TextBox4.Text = funcion.Descripcion_Tabla("NROTIMBRADO", "COMPRAS", "CODCOMPRA", TextBox5.Tag, EmpCodigo)
                 TxtMoneda1.Text = funcion.Descripcion_Tabla("TOTALCOMPRA", "COMPRAS", "CODCOMPRA", TextBox5.Tag, EmpCodigo)
                 TxtMoneda1.TextoSQL(TxtMoneda1.Text)

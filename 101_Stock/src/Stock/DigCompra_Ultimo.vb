@@ -569,11 +569,7 @@ Partial Public Class DigCompra_Ultimo
                 Me.TextBox8.Text = funcion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox5.Text, EmpCodigo)
                 Me.TextBox6.Text = funcion.Descripcion_Tabla("NUMCOMPRA", "COMPRAS", "CODCOMPRA", TextBox5.Tag, EmpCodigo)
 
-                If funcion.Validar_Tabla("CODCOMPRA", "COMPRAS", "CODCOMPRA", TextBox5.Tag, EmpCodigo) <> 0 Then
-                    Me.TextBox7.Text = funcion.Descripcion_Tabla("CONVERT(VARCHAR(10),FECHACOMPRA,103)", "COMPRAS", "CODCOMPRA", Me.TextBox5.Tag, EmpCodigo)
-                Else
-                    Me.TextBox7.Text = "0"
-                End If
+                Me.TextBox7.Text = funcion.Descripcion_Tabla("CONVERT(VARCHAR(10),FECHACOMPRA,103)", "COMPRAS", "CODCOMPRA", Me.TextBox5.Tag, EmpCodigo)
 
                 Me.TextBox4.Text = funcion.Descripcion_Tabla("NROTIMBRADO", "COMPRAS", "CODCOMPRA", TextBox5.Tag, EmpCodigo)
                 Me.TxtMoneda1.Text = funcion.Descripcion_Tabla("TOTALCOMPRA", "COMPRAS", "CODCOMPRA", TextBox5.Tag, EmpCodigo)
@@ -628,11 +624,7 @@ Partial Public Class DigCompra_Ultimo
             Me.TextBox8.Text = funcion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox5.Text, EmpCodigo)
             Me.TextBox6.Text = funcion.Descripcion_Tabla("NUMCOMPRA", "COMPRAS", "CODCOMPRA", TextBox5.Tag, EmpCodigo)
 
-            If funcion.Validar_Tabla("CODCOMPRA", "COMPRAS", "CODCOMPRA", TextBox5.Tag, EmpCodigo) <> 0 Then
-                Me.TextBox7.Text = funcion.Descripcion_Tabla("CONVERT(VARCHAR(10),FECHACOMPRA,103)", "COMPRAS", "CODCOMPRA", Me.TextBox5.Tag, EmpCodigo)
-            Else
-                Me.TextBox7.Text = "0"
-            End If
+            Me.TextBox7.Text = funcion.Descripcion_Tabla("CONVERT(VARCHAR(10),FECHACOMPRA,103)", "COMPRAS", "CODCOMPRA", Me.TextBox5.Tag, EmpCodigo)
 
             Me.TextBox4.Text = funcion.Descripcion_Tabla("NROTIMBRADO", "COMPRAS", "CODCOMPRA", TextBox5.Tag, EmpCodigo)
             Me.TxtMoneda1.Text = funcion.Descripcion_Tabla("TOTALCOMPRA", "COMPRAS", "CODCOMPRA", TextBox5.Tag, EmpCodigo)

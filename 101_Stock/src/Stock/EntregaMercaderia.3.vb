@@ -359,7 +359,7 @@ Partial Public Class EntregaMercaderia
             ' Label19 is looked up by the identifier just written to TextBox2, so TextBox2 must be
             ' set first in both branches.
             If Not valor = "" Then
-                TextBox2.Text = sentFuncion.Descripcion_Tabla("RTRIM(RUC)", "CLIENTES", "CODCLIENTE", TextBox2.Tag, Principal.EmpCodigo, True)
+                TextBox2.Text = CStr(valor)
                 Label19.Text = sentFuncion.Descripcion_Tabla("LTRIM(RTRIM(NOMBRE+APELLIDO))", "CLIENTES", "RTRIM(RUC)", TextBox2.Text, Principal.EmpCodigo, True)
             Else
                 TextBox2.Text = sentFuncion.Descripcion_Tabla("RTRIM(NUMCEDULA)", "CLIENTES", "CODCLIENTE", TextBox2.Tag, Principal.EmpCodigo, True)

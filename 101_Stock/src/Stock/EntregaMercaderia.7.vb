@@ -128,7 +128,7 @@ Partial Public Class EntregaMercaderia
             existeCompro = sentFuncion.Validar_Tabla("CODVENTA", "VENTAS", "NUMVENTA", TextBox4.Text, EmpCodigo & " AND CODCOMPROBANTE = " & codcuenta & " ")
             ' TextBox1 gets the sale code matched by number, company and document type. That code drives
             ' the detail read, which happens before the existence check.
-            TextBox1.Text = sentFuncion.Validar_Tabla("CODVENTA", "VENTAS", "NUMVENTA", TextBox4.Text, EmpCodigo & " AND CODCOMPROBANTE = " & codcuenta & " ")
+            TextBox1.Text = existeCompro
             dr = sentEntregaMercaderia.drDetalleVentas(Val(TextBox1.Text))
             With dr
                 Do While .Read()

@@ -488,7 +488,7 @@ Partial Public Class EntregaMercaderiaRemision
 
                     detEntrega.Rows(Linea - 1).Item("CantidadAEntregar") = cantEntrega
                     detEntrega.Rows(Linea - 1).Item("CantidadEntregada") += cantEntrega
-                    detEntrega.Rows(Linea - 1)("Pendientes") = cantVendida - (cantEntregada + cantEntrega)
+                    detEntrega.Rows(Linea - 1)("Pendientes") = cantPendiente
 
                     detEntrega.Rows(Linea - 1).Item("TotalEntrega") = cantEntregada + cantEntrega
 

@@ -299,7 +299,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 If cantEntrega > 0 Then
                     detEntrega.Rows(Linea - 1)("CantidadAEntregar") = cantEntrega
                     detEntrega.Rows(Linea - 1)("CantidadEntregada") = detEntrega.Rows(Linea - 1)("CantidadEntregada") + cantEntrega
-                    detEntrega.Rows(Linea - 1)("Pendientes") = cantVendida - (cantEntregada + cantEntrega)
+                    detEntrega.Rows(Linea - 1)("Pendientes") = cantPendiente
                     detEntrega.Rows(Linea - 1)("TotalEntrega") = cantEntregada + cantEntrega
                 End If
             End If

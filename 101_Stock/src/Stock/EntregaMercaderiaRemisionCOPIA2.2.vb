@@ -340,8 +340,6 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
                 Dim stockActual As Decimal
                 stockActual = ValidarCantidad(Val(TextBox9.Tag), TextBox17.Tag, TxtMoneda3.Text)
 
-                Cantidad = CDec(dt2.Rows(I)("CANTIDADVENTA"))
-
                 stockActual = ValidarCantidad(Val(TextBox9.Tag), TextBox17.Tag, TxtMoneda3.Text)
 
                 Cantidad = CDec(TxtMoneda3.Text)

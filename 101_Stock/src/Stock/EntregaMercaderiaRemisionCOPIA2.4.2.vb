@@ -81,9 +81,9 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA2
             Exit Sub
         End If
 
-        ' If either amount is blank, all three amounts are reset to zero together so the row is
+        ' If pending is blank, all three amounts are reset to zero together so the row is
         ' never added with a partial set.
-        If TxtMoneda4.Text = "" Or TxtMoneda2.Text = "" Then
+        If TxtMoneda4.Text = "" Then
             TxtMoneda4.Text = 0
             TxtMoneda2.Text = 0
             TxtMoneda3.Text = 0

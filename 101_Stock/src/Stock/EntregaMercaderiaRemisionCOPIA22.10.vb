@@ -149,7 +149,7 @@ Partial Public Class EntregaMercaderia
                 If cantEntrega > 0 Then
                     detEntrega.Rows(Linea - 1).Item("CantidadEntregada") = detEntrega.Rows(Linea - 1).Item("CantidadEntregada") + cantEntrega
                     ' Pending is the sold quantity minus the earlier deliveries and this one.
-                    detEntrega.Rows(Linea - 1).Item("Pendientes") = cantVendida - (cantEntregada + cantEntrega)
+                    detEntrega.Rows(Linea - 1).Item("Pendientes") = cantPendiente
                     detEntrega.Rows(Linea - 1).Item("TotalEntrega") = cantEntregada + cantEntrega
                 End If
             End If

@@ -475,7 +475,7 @@ Partial Friend Class EnvioFlyer
     End Sub
 
 
-    Private Async Sub btnEnviar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEnviar.Click
+    Private Sub btnEnviar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEnviar.Click
         Dim pnormal As Date = Date.Now
         If TextBox1.Text = "" AndAlso Not CheckBox1.Checked Then
             Mensaje("Debe ingresar un VENDEDOR para el envío de correo!!")

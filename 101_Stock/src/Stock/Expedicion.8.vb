@@ -77,11 +77,10 @@ Partial Public Class Expedicion
                     If MsgBox("Para ingresar un Descuento necesita autorización del Administrador", 1 + 64, "Venta") = 1 Then
                         frmPass = New AccesoAdministrador()
                         frmPass.ShowDialog()
+                        frmPass.Dispose()
                         If frmPass.NivelDevuelto = 1 Then
-                            frmPass.Dispose()
                             Mensaje("Descuento concedido", WinPopup1)
                         Else
-                            frmPass.Dispose()
                             Mensaje("Descuento cancelado", WinPopup1)
                             limpiarDetalle()
                             TextBox9.Focus()

@@ -742,8 +742,6 @@ Partial Public Class GeneracionProductos
         numprodbase = Cadenas.Extrae(codigobarra, 15, 1)
 
         numcolor = TextBox2.Text.Trim
-        Dim x As Integer
-        x = CheckedListBox1.SelectedIndex
 
         If CheckedListBox1.CheckedItems.Count = 0 Then
         Else

@@ -698,14 +698,10 @@ Partial Public Class GenerarPagoComision
                 Else
                     Mensaje("No existen datos en el periodo indicado")
                     cmdRevertir.Enabled = True
-                    frmX.Dispose()
-                    Exit Sub
                 End If
             Else
                 Mensaje("No existen datos en el periodo indicado")
                 cmdRevertir.Enabled = True
-                frmX.Dispose()
-                Exit Sub
             End If
         Else
             cmdRevertir.Enabled = True

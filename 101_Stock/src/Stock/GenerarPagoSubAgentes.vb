@@ -647,12 +647,6 @@ Partial Public Class GenerarPagoSubAgentes
 
         ArmarCondicion()
 
-        Dim fechaarc As Date
-        ' FechaCadena is converted to Date only when Fecha2 holds a date.
-        If Fecha2.FechaCadena <> "" Then
-            fechaarc = Fecha2.FechaCadena
-        End If
-
         Dim rpt As New FolderBrowserDialog
         Dim carpeta As String
         rpt.Description = "Seleccione una carpeta para exportar el Archivo"
@@ -794,11 +788,6 @@ Partial Public Class GenerarPagoSubAgentes
         End If
 
         ArmarCondicion()
-
-        Dim fechaarc As Date
-        If Fecha2.FechaCadena <> "" Then
-            fechaarc = Fecha2.FechaCadena
-        End If
 
         Dim rpt As New FolderBrowserDialog
         Dim carpeta As String

@@ -312,8 +312,6 @@ Partial Public Class GenerarTxtSudamerisPagoSIPAP
             Return
         End If
         ArmarCondicion()
-        Dim fhasta As Date
-        If Fecha2.FechaCadena <> "" Then fhasta = Fecha2.FechaCadena
 
         Dim ruta As String
         Dim bdd As New FolderBrowserDialog

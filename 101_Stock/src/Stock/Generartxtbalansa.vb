@@ -3,7 +3,6 @@ Imports System.Xml
 Imports System.ComponentModel
 Imports System.Reflection
 Imports System.Drawing.Drawing2D
-Imports System.Threading
 Namespace Stock
 Partial Public Class Generartxtbalansa
     Inherits System.Windows.Forms.Form

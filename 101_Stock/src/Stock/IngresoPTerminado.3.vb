@@ -272,9 +272,7 @@ Partial Public Class IngresoPTerminado
     End Function
     Private Function MakeDataSetPaganza()
         ''-------detalle paganza
-        Dim cuotapa As Long
         Dim importepa As Decimal
-        cuotapa = Val(TxtMoneda16.Text)
         importepa = TxtMoneda13.Text
         ' The table is added to the data set only once, because adding it to the same data set
         ' again throws.

@@ -669,7 +669,7 @@ Partial Public Class InventarioListado
         End If
 
         ' Recording dates use fechahoradesde and fechahorahasta, joined here from Fecha3 or Fecha4
-        ' and the matching picker's time, as the pickers' Validated handlers also do.
+        ' and the matching picker's time.
         If Me.Fecha3.Text.Replace("/", "").Trim <> "" Then fechahoradesde = Me.Fecha3.Text + " " & dtpdesdegrabacion.Text
         If Me.Fecha4.Text.Replace("/", "").Trim <> "" Then fechahorahasta = Me.Fecha4.Text + " " & dtphastagrabacion.Text
         If Me.Fecha3.Text.Replace("/", "").Trim.Length <> 0 And Me.Fecha4.Text.Replace("/", "").Trim.Length <> 0 Then
@@ -1366,27 +1366,6 @@ Partial Public Class InventarioListado
 
     Private Sub Fecha3_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Fecha3.Validated
 
-    End Sub
-
-    ''' <summary>
-    ''' Joins Fecha3's text and the picker's time with one space. The result is what ArmarCondicion
-    ''' casts to DATETIME for ID.FECGRA. When Fecha3 is empty the previous value is kept, but
-    ''' ArmarCondicion then skips that clause.
-    ''' </summary>
-    Private Sub dtpdesdegrabacion_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpdesdegrabacion.Validated
-
-        If Me.Fecha3.Text.Replace("/", "").Trim <> "" Then
-            fechahoradesde = Me.Fecha3.Text + " " & dtpdesdegrabacion.Text
-
-        End If
-    End Sub
-
-    Private Sub DateTimePicker1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtphastagrabacion.Validated
-        If Me.Fecha4.Text.Replace("/", "").Trim <> "" Then
-            fechahorahasta = Me.Fecha4.Text + " " & dtphastagrabacion.Text
-        Else
-
-        End If
     End Sub
 
     Private Sub Fecha3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Fecha3.TextChanged
