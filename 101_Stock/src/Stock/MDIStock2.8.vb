@@ -228,6 +228,7 @@ Partial Public Class MDIStock2
         ModuloCodigo = "Verificacion" 'El nombre de la opción dentro de la B.D.
         If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
             MsgBox("Acceso Denegado", MsgBoxStyle.Critical, "Control de Acceso")
+            frm.Dispose()
 
         Else
 
