@@ -355,6 +355,11 @@ Partial Public Class MODELOS
         ' The button caption selects insert or update. Modificar sets it, and Cancelar or a
         ' successful update restores it.
         If cmdGrabar.Text = "&Grabar" Then
+            If estado = 0 AndAlso sentFuncion.Validar_Tabla("CODMODELOS", "MODELOS", "NUMMODELOS", TextBox1.Text, Principal.EmpCodigo) Then
+                Mensaje("Codigo ya existe")
+                TextBox1.Focus()
+                Exit Sub
+            End If
             Dim codRetorno As Integer = modelosDatos.Insertar(TextBox1.Text, TextBox2.Text, Principal.UsuCodigo, Principal.EmpCodigo)
 
             Mensaje("Registro guardado correctamente")
@@ -405,6 +410,7 @@ Partial Public Class MODELOS
             End If
 
         End If
+        msg.Dispose()
     End Sub
 
     Private Sub Primero()
@@ -457,12 +463,13 @@ Partial Public Class MODELOS
         Me.DsMover.Dispose()
         Me.DsMover.Clear()
         Me.DsMover = Me.modelosDatos.DsRecorrerDescripcion(parametro)
+        Me.TextBox1.Tag = parametro.ToString()
         Me.TextBox1.DataBindings.Add(New Binding("Text", Me.DsMover, "Table.NUMMODELOS"))
         Me.TextBox2.DataBindings.Add(New Binding("Text", Me.DsMover, "Table.DESMODELOS"))
         Me.TextBox1.Text = Me.TextBox1.Text.Trim
         Me.TextBox2.Text = Me.TextBox2.Text.Trim
     End Sub
-    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox2.KeyPress
+    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         Dim t As Int16
         t = Asc(e.KeyChar)
         If t = 13 Then
@@ -495,7 +502,7 @@ Partial Public Class MODELOS
 
     Private Sub TextBox2_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.Leave
         TextBox2.Text = TextBox2.Text.ToUpper
-        If TextBox1.Text.Length = 0 Then
+        If TextBox2.Text.Length = 0 Then
             Mensaje("Descripcion no puede quedar en blanco")
             TextBox2.Focus()
             Exit Sub
