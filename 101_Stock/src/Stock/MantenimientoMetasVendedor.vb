@@ -433,7 +433,7 @@ Partial Public Class MantenimientoMetasVendedor
 
         Select Case e.KeyCode
             Case Keys.Up
-                TxtMoneda4.Focus()
+                TxtMoneda9.Focus()
 
             Case Keys.Down
                 TxtMoneda5.Focus()
@@ -449,7 +449,7 @@ Partial Public Class MantenimientoMetasVendedor
             AsignarDataBindsBuscar(Val(TextBox1.Tag))
             TxtMoneda4.Focus()
         Else
-            TextBox1.Text = Principal.funcion.Descripcion_Tabla("CODIGOBARRA", "PRODUCTOS", "CODPRODUCTO", Val(TextBox1.Tag), Principal.EmpCodigo)
+            TextBox1.Text = Principal.funcion.Descripcion_Tabla("NUMVENDEDOR", "VENDEDOR", "CODVENDEDOR", Val(TextBox1.Tag), Principal.EmpCodigo)
         End If
     End Sub
 
@@ -459,16 +459,16 @@ Partial Public Class MantenimientoMetasVendedor
         Dim row As Integer
 
         For row = 0 To dt.Rows.Count - 1
-            ' Math.Round on Decimal rounds halves to even, so 2.5 shows as 2 and 3.5 as 4. CDec
+            ' Math.Round on Decimal rounds halves to even at CANDECIMALESIMPORTE places. CDec
             ' throws if any of these columns holds DBNull, so every row needs all eight values.
-            dt.Rows(row).Item("ObjetivoQPV") = Math.Round(CDec(dt.Rows(row).Item("ObjetivoQPV")), 0)
-            dt.Rows(row).Item("PlusQPV") = Math.Round(CDec(dt.Rows(row).Item("PlusQPV")), 0)
-            dt.Rows(row).Item("ObjetivoParcialQPV") = Math.Round(CDec(dt.Rows(row).Item("ObjetivoParcialQPV")), 0)
-            dt.Rows(row).Item("PlusParcialQPV") = Math.Round(CDec(dt.Rows(row).Item("PlusParcialQPV")), 0)
-            dt.Rows(row).Item("ObjetivoImporte") = Math.Round(CDec(dt.Rows(row).Item("ObjetivoImporte")), 0)
-            dt.Rows(row).Item("PlusImporte") = Math.Round(CDec(dt.Rows(row).Item("PlusImporte")), 0)
-            dt.Rows(row).Item("ObjetivoParcialImporte") = Math.Round(CDec(dt.Rows(row).Item("ObjetivoParcialImporte")), 0)
-            dt.Rows(row).Item("PlusParcialImporte") = Math.Round(CDec(dt.Rows(row).Item("PlusParcialImporte")), 0)
+            dt.Rows(row).Item("ObjetivoQPV") = Math.Round(CDec(dt.Rows(row).Item("ObjetivoQPV")), CInt(CANDECIMALESIMPORTE))
+            dt.Rows(row).Item("PlusQPV") = Math.Round(CDec(dt.Rows(row).Item("PlusQPV")), CInt(CANDECIMALESIMPORTE))
+            dt.Rows(row).Item("ObjetivoParcialQPV") = Math.Round(CDec(dt.Rows(row).Item("ObjetivoParcialQPV")), CInt(CANDECIMALESIMPORTE))
+            dt.Rows(row).Item("PlusParcialQPV") = Math.Round(CDec(dt.Rows(row).Item("PlusParcialQPV")), CInt(CANDECIMALESIMPORTE))
+            dt.Rows(row).Item("ObjetivoImporte") = Math.Round(CDec(dt.Rows(row).Item("ObjetivoImporte")), CInt(CANDECIMALESIMPORTE))
+            dt.Rows(row).Item("PlusImporte") = Math.Round(CDec(dt.Rows(row).Item("PlusImporte")), CInt(CANDECIMALESIMPORTE))
+            dt.Rows(row).Item("ObjetivoParcialImporte") = Math.Round(CDec(dt.Rows(row).Item("ObjetivoParcialImporte")), CInt(CANDECIMALESIMPORTE))
+            dt.Rows(row).Item("PlusParcialImporte") = Math.Round(CDec(dt.Rows(row).Item("PlusParcialImporte")), CInt(CANDECIMALESIMPORTE))
         Next
 
         ' Nothing is loaded into the grid while it is hidden or no vendor code is shown. When no
@@ -1109,6 +1109,7 @@ Partial Public Class MantenimientoMetasVendedor
         ' Opens the commission-range screen modally. This form waits until it closes.
         Dim nueva As New RangoVendedorComisiones
         nueva.ShowDialog()
+        nueva.Dispose()
     End Sub
 
 
