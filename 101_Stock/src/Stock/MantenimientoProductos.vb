@@ -91,10 +91,10 @@ Partial Public Class MantenimientoProductos
                 ' Keys are the form name followed by Color1 or Color2. An add node without a key
                 ' attribute makes this line throw.
                 If childNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = Color.FromName(childNode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(childNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If childNode.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = Color.FromName(childNode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(childNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -440,8 +440,8 @@ Partial Public Class MantenimientoProductos
     End Sub
     Private Sub TextBox6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox6.KeyDown
         Select Case e.KeyCode
-            Case Keys.Up : TextBox3.Focus()
-            Case Keys.Down : TxtMoneda3.Focus()
+            Case Keys.Up : TxtMoneda3.Focus()
+            Case Keys.Down : TextBox3.Focus()
         End Select
     End Sub
 
