@@ -106,11 +106,11 @@ Partial Public Class MantenimientoPromocion
                 End If
 
                 If raiz.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    Me.TopLeftColor.Color = Drawing.Color.FromName(raiz.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(raiz.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
                 If raiz.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    Me.BottomRightColor.Color = Drawing.Color.FromName(raiz.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(raiz.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -331,6 +331,7 @@ Partial Public Class MantenimientoPromocion
             End If
 
         End If
+        frm.Dispose()
     End Sub
 
     Public Sub Cancelar()
@@ -641,6 +642,7 @@ Partial Public Class MantenimientoPromocion
             ' This check runs only after the user has confirmed the deletion.
             If TextBox1.Text = "" Then
                 Mensaje("No ha seleccionado una producto")
+                frm.Dispose()
                 Exit Sub
             End If
 
