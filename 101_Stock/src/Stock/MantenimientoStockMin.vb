@@ -257,7 +257,7 @@ Partial Public Class MantenimientoStockMin
         If Me.CargarDatos Then
             ' The old table is emptied before its reference is replaced by the freshly loaded one.
             dtCodigo.Rows.Clear()
-            dtCodigo = SentStockMinimo.DsRecorrerCodigo(Principal.EmpCodigo)
+            dtCodigo = SentMantenimientoPrecio.DsRecorrerCodigo(Principal.EmpCodigo)
             Call AsignarDataBinds()
             Me.CargarDatos = False
         End If
@@ -581,6 +581,9 @@ Partial Public Class MantenimientoStockMin
         'comportamiento del formulario a los controles
         Me.TextBox1.DataBindings.Clear()
         Me.Label2.DataBindings.Clear()
+
+        Me.TextBox1.DataBindings.Add(New Binding("Tag", dtCodigo, "CODPRODUCTO"))
+        Me.TextBox1.DataBindings.Clear()
 
         dtDescripcion.Rows.Clear()
 
