@@ -691,7 +691,7 @@ Partial Public Class MantenimientoVcto
         dgTable.AlternatingBackColor = Color.LightGray
 
         dgCol = New DataGridTextBoxColumn
-        dgCol.MappingName = "CODIGOBARA"
+        dgCol.MappingName = "CODIGOBARRA"
         dgCol.HeaderText = "Codigo de Barra"
         dgCol.Width = 150
         dgTable.GridColumnStyles.Add(dgCol)
@@ -766,8 +766,13 @@ Partial Public Class MantenimientoVcto
             Exit Sub
         End If
 
-        ' New date and batch go with the original values held in the Tags. If no grid row was
-        ' picked, those Tags hold whatever was left there.
+        If modificar = 0 Then
+            Mensaje("Seleccione un Vencimiento / Lote de la grilla", Nothing)
+            Exit Sub
+        End If
+
+        ' New date and batch go with the original values held in the Tags, filled from the grid
+        ' row that was picked.
         If SentMantenimientoVcto.Modificar(Val(TextBox1.Tag), SucCodigo, UsuCodigo, EmpCodigo, Fecha1.Text, TextBox7.Text, Fecha1.Tag, TextBox7.Tag) = True Then
             Mensaje("Se ha modificado correctamente el Vencimiento / Lote", Nothing)
             ' On success the grid is reloaded and the detail cleared, and NuevoPrecio resets
