@@ -39,7 +39,7 @@ Partial Public Class MaqCliente
 #Region " COLOR DE FONDO "
     ''' <summary>
     ''' color1 and color2 are assigned only here, and _Closing writes whatever they hold back to the
-    ''' settings file. The name saved is what Configuraciones later passes to Color.FromName, so
+    ''' settings file. The name saved is what Configuraciones later passes to Funcion.AColor, so
     ''' both ends must keep the same format.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
@@ -95,11 +95,11 @@ Partial Public Class MaqCliente
             If oNodeChildren.Name = "add" Then
 
                 If oNodeChildren.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    TopLeftColor.Color = Color.FromName(oNodeChildren.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(oNodeChildren.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
                 If oNodeChildren.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    BottomRightColor.Color = Color.FromName(oNodeChildren.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(oNodeChildren.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
             End If
