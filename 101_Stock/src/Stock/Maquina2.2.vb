@@ -466,7 +466,7 @@ Partial Public Class Maquina2
         ' Up and Down arrows move through the header fields in a fixed ring. Down from TxtMoneda4
         ' wraps back to TextBox2.
         If e.KeyCode = Keys.Up Then
-            TxtMoneda3.Focus()
+            TxtMoneda4.Focus()
         ElseIf e.KeyCode = Keys.Down Then
             TextBox3.Focus()
         End If
