@@ -176,6 +176,8 @@ Partial Public Class Maquina2
             ' row's rate into the box without keeping a live link to the DataSet.
             TxtMoneda1.DataBindings.Clear()
             TxtMoneda2.DataBindings.Clear()
+            TxtMoneda1.Text = ""
+            TxtMoneda2.Text = ""
             TxtMoneda1.DataBindings.Add(New Binding("Text", dtMonedaCotizacion, "Table.Cotizacion1venta"))
             TxtMoneda2.DataBindings.Add(New Binding("Text", dtMonedaCotizacion, "Table.Cotizacion2venta"))
             TxtMoneda1.DataBindings.Clear()
@@ -185,6 +187,8 @@ Partial Public Class Maquina2
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
 
         Catch
+            TxtMoneda1.Text = "0"
+            TxtMoneda2.Text = "0"
         Finally
             ' Runs even when the lookup fails. Only a rate text of exactly "0" triggers the
             ' warning.
@@ -634,6 +638,7 @@ Partial Public Class Maquina2
         aux = dtProductos.Rows(linea).Item("CANTIDAD")
         costo = dtProductos.Rows(linea).Item("COSTO")
         TextBox9.Tag = dtProductos.Rows(linea).Item("CODPRODUCTO")
+        TextBox10.Tag = dtProductos.Rows(linea).Item("CODFORMULA")
         TextBox9.Text = dtProductos.Rows(linea).Item("CODIGOBARRA")
         TextBox10.Text = dtProductos.Rows(linea).Item("PRODUCTO")
         TxtMoneda3.TextoSQL(aux)
