@@ -102,9 +102,9 @@ Partial Public Class MARCAS
                         Me.WindowState = FormWindowState.Normal
                     End If
                 End If
-                ' The colour is stored by name and read back with Color.FromName.
-                If elementos.Attributes.GetNamedItem("key").Value = "MarcasColor1" Then TopLeftColor.Color = Color.FromName(elementos.Attributes.GetNamedItem("value").Value.ToString)
-                If elementos.Attributes.GetNamedItem("key").Value = "MarcasColor2" Then BottomRightColor.Color = Color.FromName(elementos.Attributes.GetNamedItem("value").Value.ToString)
+                ' The colour is stored by name, or as hex ARGB when it has no known name, and read back with Funcion.AColor.
+                If elementos.Attributes.GetNamedItem("key").Value = "MarcasColor1" Then TopLeftColor.Color = Global.Funcion.Funcion.AColor(elementos.Attributes.GetNamedItem("value").Value.ToString)
+                If elementos.Attributes.GetNamedItem("key").Value = "MarcasColor2" Then BottomRightColor.Color = Global.Funcion.Funcion.AColor(elementos.Attributes.GetNamedItem("value").Value.ToString)
             End If
         Next
     End Sub
@@ -302,7 +302,7 @@ Partial Public Class MARCAS
                 Dim ResultadoInteger As Integer
                 ResultadoBoolean = sentMarcas.Insertar(TextBox1.Text, TextBox2.Text, UsuCodigo, EmpCodigo)
                 ResultadoInteger = CType(ResultadoBoolean, Integer)
-                Me.Mensaje("Registro guardado correctamente")
+                If ResultadoBoolean Then Me.Mensaje("Registro guardado correctamente") Else Me.Mensaje("Registro no se ha guardado")
             End If
             ' Both the button text and estado = 2 are required. Modificar sets both, and Cancelar
             ' restores the text so the next save inserts.
@@ -367,6 +367,7 @@ Partial Public Class MARCAS
                 Mensaje("Registro no fue Eliminado")
             End If
         End If
+        Resp.Dispose()
     End Sub
     Private Sub Primero()
         VerificarDatos()
@@ -416,6 +417,7 @@ Partial Public Class MARCAS
         DsMover.Dispose()
         DsMover.Clear()
         DsMover = sentMarcas.DsRecorrerDescripcion(parametro)
+        TextBox1.Tag = parametro
         TextBox1.DataBindings.Add(New Binding("Text", DsMover, "Table.NUMMARCAS"))
         TextBox2.DataBindings.Add(New Binding("Text", DsMover, "Table.DESMARCAS"))
         TextBox1.Text = TextBox1.Text.Trim
@@ -451,7 +453,7 @@ Partial Public Class MARCAS
     End Sub
     Private Sub TextBox2_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles TextBox2.Leave
         TextBox2.Text = TextBox2.Text.ToUpper()
-        If TextBox1.Text.Length = 0 Then
+        If TextBox2.Text.Length = 0 Then
             Mensaje("Descripcion no puede quedar en blanco")
             TextBox2.Focus()
         End If
