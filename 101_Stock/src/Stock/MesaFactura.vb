@@ -330,6 +330,7 @@ Partial Public Class MesaFactura
         ' The whole table is passed, including unmarked and already invoiced rows, along with
         ' their Facturar value.
         vp.ShowDialog()
+        vp.Dispose()
         Me.Refresh()
 
         ' When the estimate's ESTADO reaches 2, the form closes with OK. Otherwise the detail is
@@ -627,8 +628,6 @@ Partial Public Class MesaFactura
         Dim txtMonedaIva As Decimal
         Dim descuento As Decimal
         Dim descuentoTotal As Decimal
-        Dim porcendescu As Decimal
-        Dim porcendescu2 As Decimal
         Dim txtCostoUltimo As Decimal
         Dim txtCostoPromedio As Decimal
         Dim porcenIva As Decimal
@@ -640,28 +639,16 @@ Partial Public Class MesaFactura
         txtCantidad = CDec(TxtMoneda3.Text)
         txtPrecioVentaBruto = CDec(TxtMoneda4.Text)
         porcenIva = CDec(TxtMoneda19.Text)
-        porcendescu = CDec(TxtMoneda22.Text)
         porcenIva2 = CDec(TxtMoneda20.Text)
-        porcendescu2 = CDec(TxtMoneda23.Text)
         Dim preciosugeridoporc As Decimal = 0
 
         porcencomi = CDec(TxtMoneda21.Text)
-        ' With CALCIVA = 1, taxed lines take their IVA percent and coefficient from
-        ' TxtMoneda22/TxtMoneda23. Otherwise they take the product values in
-        ' TxtMoneda19/TxtMoneda20. An exempt client always gets zero for both.
+        ' Lines take their IVA percent and coefficient from the product values in
+        ' TxtMoneda19/TxtMoneda20, whatever CALCIVA is. An exempt client always gets
+        ' zero for both.
         If ClienteExento <> 1 Then
-            If CALCIVA = 1 Then
-                If TxtMoneda6.Text = "0" Then
-                    coeficienteIva = porcenIva2
-                    porcentajeIva = porcenIva
-                Else
-                    coeficienteIva = porcendescu2
-                    porcentajeIva = porcendescu
-                End If
-            Else
-                coeficienteIva = porcenIva2
-                porcentajeIva = porcenIva
-            End If
+            coeficienteIva = porcenIva2
+            porcentajeIva = porcenIva
         Else
             coeficienteIva = 0
             porcentajeIva = 0
