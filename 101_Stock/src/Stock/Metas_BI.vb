@@ -180,10 +180,10 @@ Partial Public Class Metas_BI
                         xmlnode.Attributes.GetNamedItem("value").Value = "0"
                     End If
                 End If
-                If xmlnode.Attributes.GetNamedItem("key").Value = CType(Me.Name.ToString & "Color1", String) Then
+                If xmlnode.Attributes.GetNamedItem("key").Value = CType(Me.Name.ToString & "Color1", String) AndAlso Not color1 Is Nothing Then
                     xmlnode.Attributes.GetNamedItem("value").Value = color1
                 End If
-                If xmlnode.Attributes.GetNamedItem("key").Value = CType(Me.Name.ToString & "Color2", String) Then
+                If xmlnode.Attributes.GetNamedItem("key").Value = CType(Me.Name.ToString & "Color2", String) AndAlso Not color2 Is Nothing Then
                     xmlnode.Attributes.GetNamedItem("value").Value = color2
                 End If
             End If
@@ -608,6 +608,14 @@ Partial Public Class Metas_BI
     End Sub
 
     Private Sub AsignarDataBindsBuscar(ByVal parametro_busqueda As Long)
+        VerificarDatos()
+        Dim i As Integer
+        For i = 0 To ds.Tables("Table").Rows.Count - 1
+            If Val(ds.Tables("Table").Rows(i)("CODSUCURSAL").ToString) = parametro_busqueda Then
+                Me.BindingContext.Item(ds, "Table").Position = i
+                Exit For
+            End If
+        Next
         LimpiarDatabinds()
         LimpiarDatabindsMoneda()
         TextBox1.DataBindings.Add(New Binding("Text", ds, "Table.CODANHO"))     'codigo de anho
@@ -866,7 +874,7 @@ Partial Public Class Metas_BI
         TextCol6 As DataGridTextBoxColumn, TextCol7 As DataGridTextBoxColumn,
         TextCol8 As DataGridTextBoxColumn
 
-        TS.MappingName = "MetasBI"
+        TS.MappingName = "Metas_BI"
         TS.AlternatingBackColor = Color.LightGray
 
         TextCol1 = New DataGridTextBoxColumn
@@ -876,14 +884,14 @@ Partial Public Class Metas_BI
         TS.GridColumnStyles.Add(TextCol1)
 
         TextCol = New DataGridTextBoxColumn
-        TextCol.MappingName = "Anho"
+        TextCol.MappingName = "CodAnho"
         TextCol.HeaderText = "Anho"
         TextCol.Width = 60
         TextCol.ReadOnly = True
         TS.GridColumnStyles.Add(TextCol)
 
         TextCol2 = New DataGridTextBoxColumn
-        TextCol2.MappingName = "Sucursal"
+        TextCol2.MappingName = "CodSucursal"
         TextCol2.HeaderText = "Sucursal"
         ' Sucursal takes the width left by the fixed columns, so a form 750 pixels wide gives 420.
         TextCol2.Width = Me.Width - 330
@@ -1383,6 +1391,9 @@ Partial Public Class Metas_BI
                 If sentMetasBI.EliminarDet(CType(TextBox1.Text, Long), CType(TextBox3.Tag, String), FlatComboBox1.Text, CType(UsuCodigo, String), CType(EmpCodigo, Long)) Then
                     ' The local row is removed only after the server delete succeeds.
                     metasBI.Rows.RemoveAt(CType(Linea - 1, Integer))
+                    For i As Integer = 0 To metasBI.Rows.Count - 1
+                        metasBI.Rows(i)("Lin") = i + 1
+                    Next
                     Linea = -1
                     Mensaje("Registro eliminado correctamente")
                     TextBox2.Text = ""
@@ -1689,16 +1700,11 @@ Partial Public Class Metas_BI
         Dim sucursal As String = sentFuncion.ExecuteScalar("SELECT CODSUCURSAL FROM SUCURSAL WHERE NUMSUCURSAL = '" &
                                                            Replace(codSucursal, "'", "''") & "' ")
         If cmdGrabar.Text = "&Grabar" Then
-            If sentFuncion.Validar_Tabla("CODANHO", "METAS_BI", "CODANHO", TextBox2.Text, CType(EmpCodigo, String)) > 0 Then
-                If sentFuncion.Validar_Tabla("CODANHO", "METAS_BI", "CODSUCURSAL", sucursal, CType(EmpCodigo, String)) > 0 Then
-                    If sentFuncion.Validar_Tabla("CODANHO", "METAS_BI", "DESMES", Label9.Text, CType(EmpCodigo, String)) > 0 Then
-                        Mensaje("La meta para esta sucursal ya fue definida en este mes. Verificar!!!")
-                        TxtMoneda4.Text = 0
-                        TextBox3.Focus()
-                    Else
-                    End If
-                Else
-                End If
+            If CLng(sentFuncion.Tabla_Parametros("SELECT COUNT(*) FROM METAS_BI WHERE CODANHO = @ANHO AND CODSUCURSAL = @SUCURSAL AND DESMES = @MES AND CODEMPRESA = @EMPRESA",
+                                                 "@ANHO", TextBox2.Text, "@SUCURSAL", If(sucursal, ""), "@MES", Label9.Text, "@EMPRESA", EmpCodigo).Rows(0)(0)) > 0 Then
+                Mensaje("La meta para esta sucursal ya fue definida en este mes. Verificar!!!")
+                TxtMoneda4.Text = 0
+                TextBox3.Focus()
             Else
             End If
         Else
