@@ -241,6 +241,7 @@ Partial Public Class MigraClientes
         Dim objcmd As New BD.ABD
         Dim objconn As New SqlConnection
         objconn = objcmd.Abrir
+        Try
         ' The command text set here is the ODBC SELECT. It is overwritten before every
         ' ExecuteNonQuery below.
         cmd = New SqlCommand(sql, objconn)
@@ -481,6 +482,9 @@ Partial Public Class MigraClientes
                 Exit Sub
             End If
         Next
+        Finally
+            objconn.Close()
+        End Try
     End Sub
     Public Sub borrardbf()
         Dim dirpaht, sql As String
@@ -498,8 +502,11 @@ Partial Public Class MigraClientes
 
         ocmd = New OdbcCommand(sql, oODBCConnection)
         oODBCConnection.Open()
-        ocmd.ExecuteNonQuery()
-        oODBCConnection.Close()
+        Try
+            ocmd.ExecuteNonQuery()
+        Finally
+            oODBCConnection.Close()
+        End Try
     End Sub
 
     Public Sub GENERARMigracion3()
@@ -646,9 +653,8 @@ Partial Public Class MigraClientes
                 odr.Close()
             End Try
         Finally
-
+            oODBCConnection.Close()
         End Try
-        oODBCConnection.Close()
         Dim objcmd As New BD.ABD
         Dim objconn As New SqlConnection
         ' This connection is opened and closed only here. grabarMigracion opens its own connection
@@ -756,14 +762,17 @@ Partial Public Class MigraClientes
 
                 sql = ""
                 '----------------------------------------------------------------
+                codzona = sentFuncion.Validar_Tabla("CODZONA", "ZONA", "NUMZONA", numzona, EmpCodigo, True)
+                codcobrador = sentFuncion.Validar_Tabla("CODCOBRADOR", "COBRADOR", "NUMCOBRADOR", numcobrador, EmpCodigo, True)
+                codvendedor = sentFuncion.Validar_Tabla("CODVENDEDOR", "VENDEDOR", "NUMVENDEDOR", numvendedor, EmpCodigo, True)
                 sql = "INSERT INTO clientes(CODCLIENTE, NUMCLIENTE, NOMBRE, APELLIDO, CODUSUARIO, CODEMPRESA, " & _
                 "CODPLANCUENTA, CODZONA, CODCOBRADOR, CODVENDEDOR, CODTIPOCLIENTE, NUMCEDULA, " & _
-                "RUC, DIRECCION, TELEFONO, CELULAR, FAX, EMAIL, WEB, LIMCREDITO, FECHAINGRESO, FECGRA, PORCENTAJE, OBSERVACION) " & _
+                "RUC, DIRECCION, TELEFONO, CELULAR, FAX, EMAIL, WEB, LIMCREDITO, FECHAINGRESO, FECGRA, PORCENTAJE, OBSERVACION, DIASVENCIMIENTO) " & _
                 " VALUES ('" & codcliente & "', @codigo, '" & "" & _
                 "', @descripcion, '" & UsuCodigo & "','" & EmpCodigo & "', null," & _
                "'" & codzona & "', '" & codcobrador & "','" & codvendedor & "', 1," & _
                 "'', @ruc, @direccion, @telefono,'','',  ''," & _
-                "''," & montolimite & ",  '" & fechaingreso & "','" & strFecha & " ', " & porcentaje & ", ''  )"
+                "''," & montolimite.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",  '" & fechaingreso & "','" & strFecha & " ', " & porcentaje.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", '', " & diasvencimiento & "  )"
                 ' These four parameters are added only on the insert path. Each If(x, "") turns
                 ' Nothing into an empty string, because AddWithValue cannot send a null reference
                 ' as a value.
@@ -851,12 +860,12 @@ Partial Public Class MigraClientes
                         XMLnodo2.Attributes.GetNamedItem("value").Value = "0"
                     End If
                 End If
-                If XMLnodo2.Attributes.GetNamedItem("key").Value = "MigraClientesColor1" Then
+                If color1 IsNot Nothing AndAlso XMLnodo2.Attributes.GetNamedItem("key").Value = "MigraClientesColor1" Then
                     ' color1 and color2 stay Nothing until a ColorChanged event fires, so
-                    ' untouched pickers write no chosen color.
+                    ' untouched pickers leave the stored color as it is.
                     XMLnodo2.Attributes.GetNamedItem("value").Value = color1
                 End If
-                If XMLnodo2.Attributes.GetNamedItem("key").Value = "MigraClientesColor2" Then
+                If color2 IsNot Nothing AndAlso XMLnodo2.Attributes.GetNamedItem("key").Value = "MigraClientesColor2" Then
                     XMLnodo2.Attributes.GetNamedItem("value").Value = color2
                 End If
             End If
