@@ -318,6 +318,7 @@ Partial Public Class MigraProductos
         End If
         MessageBox.Show(Mensaje)
         oODBCConnection.Close()
+        oODBCConnection2.Close()
 
     End Sub
     Public Sub grabarMigracion(ByVal codigo As String, ByVal descripcion As String, _
@@ -371,7 +372,7 @@ Partial Public Class MigraProductos
                 ' porcentaje is concatenated into the statement as text, so its decimal must be
                 ' written the way SQL Server reads numbers. The discount number itself goes as a
                 ' parameter.
-                sql = "INSERT INTO DESCUENTOPRODUCTO (CODDESCUENTO, CodUsuario, CodEmpresa, NUMDESCUENTO, PORCENTAJEDESCUENTO, FecGra) VALUES ( " & codDescuento & ", " & UsuCodigo & ", " & EmpCodigo & ", @numdescuento, " & porcentaje & ", " & "GETDATE())"
+                sql = "INSERT INTO DESCUENTOPRODUCTO (CODDESCUENTO, CodUsuario, CodEmpresa, NUMDESCUENTO, PORCENTAJEDESCUENTO, FecGra) VALUES ( " & codDescuento & ", " & UsuCodigo & ", " & EmpCodigo & ", @numdescuento, " & Str(porcentaje) & ", " & "GETDATE())"
                 cmd.CommandText = sql
                 cmd.Parameters.Clear()
                 cmd.Parameters.AddWithValue("@numdescuento", numDescuento)
@@ -379,7 +380,7 @@ Partial Public Class MigraProductos
             Else
                 codDescuento = existeDescuento
                 sql = ""
-                sql = "UPDATE DESCUENTOPRODUCTO SET PORCENTAJEDESCUENTO = '" & porcentaje & "', CODUSUARIO = " & UsuCodigo & ", " & _
+                sql = "UPDATE DESCUENTOPRODUCTO SET PORCENTAJEDESCUENTO = '" & Str(porcentaje) & "', CODUSUARIO = " & UsuCodigo & ", " & _
                       "FECGRA = GETDATE () WHERE CODDESCUENTO = " & codDescuento & " and CodEmpresa = " & EmpCodigo & " "
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
@@ -391,7 +392,7 @@ Partial Public Class MigraProductos
             codMedida = sentFuncion.Validar_Tabla("CODMEDIDA", "UNIDADMEDIDA", "NUMMEDIDA", numunidad, EmpCodigo, True)
             'CODIGO DE MONEDA DEL DESCUENTO !!!
             codmoneda2 = sentFuncion.Validar_Tabla("CODMONEDA", "MONEDA", "NUMMONEDA", nummonpre, EmpCodigo, True)
-            codIVA1 = sentFuncion.Validar_Tabla("CODIVA", "IVA", "NUMIVA", numiva, EmpCodigo, True)
+            codIVA1 = sentFuncion.Validar_Tabla("CODIVA", "IVA", "NUMIVA", numporiva, EmpCodigo, True)
             codestadoProducto1 = sentFuncion.Validar_Tabla("CODESTADOPRODUCTO", "ESTADOPRODUCTO", "NUMESTADOPRODUCTO", numestado, EmpCodigo, True)
             ' codigo de PROVEEDOR !!
             codproveedor = sentFuncion.Validar_Tabla("CODPROVEEDOR", "PROVEEDOR", "NUMPROVEEDOR", numproveedor, EmpCodigo, True)
@@ -586,7 +587,6 @@ Partial Public Class MigraProductos
                             cmd.ExecuteNonQuery()
                         End If
                     Loop
-                Catch ex As Exception
                 Finally
                     odr2.Close()
                 End Try
@@ -914,10 +914,10 @@ Partial Public Class MigraProductos
                 dr.Close()
             End Try
         Finally
+            conn.Close()
         End Try
 
         'fin DS
-        conn.Close()
         ' Suppliers and lookups must exist before the products, because grabarMigracion resolves
         ' their codes by number.
         generarTablas()
@@ -1255,6 +1255,7 @@ Partial Public Class MigraProductos
         dirpaht = Dirtemporal
         sConnString = "Driver={Microsoft dBase Driver (*.dbf)};DBQ=" & dirpaht
         ' A new dBase connection replaces oODBCConnection for the remaining groups.
+        oODBCConnection.Close()
         oODBCConnection = New System.Data.Odbc.OdbcConnection(sConnString)
         oODBCConnection.Open()
 
