@@ -275,6 +275,7 @@ Partial Public Class MigracionDatos
     End Function
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMigrar.Click
         Mensaje = ""
+        problema = False
         dirpaht = Dirmovim
         sConnString = "Provider=vfpoledb.1;;Data Source=" & dirpaht
         GenerarProductos()
@@ -505,13 +506,15 @@ Partial Public Class MigracionDatos
                 End While
                 linea = "Es un punto de depuracion"
             Catch exc As Exception
-                MsgBox(exc.Message.ToString & " " & codigobarra.Trim)
+                MsgBox(exc.Message.ToString & " " & codigobarra)
+                problema = True
             Finally
                 reader.Close()
             End Try
 
         Catch exc As Exception
-            MsgBox(exc.Message.ToString & " " & codigobarra.Trim)
+            MsgBox(exc.Message.ToString & " " & codigobarra)
+            problema = True
         Finally
 
         End Try
@@ -519,6 +522,7 @@ Partial Public Class MigracionDatos
         GenerarTablasMenores()
 
         Dim a As Long
+        Dim problemaPrevio As Boolean = problema
         ' Conexion con Base de datos SqlServer
         codproducto = 0
         sql = ""
@@ -564,6 +568,7 @@ Partial Public Class MigracionDatos
                 Exit Sub
             End If
         Next
+        If problemaPrevio Then problema = True
     End Sub
 
     Public Sub GrabarProducto(ByVal codigobarra As String, ByVal descripcion As String, ByVal numproveedor As String, ByVal numfamilia As String, ByVal numlinea As String, ByVal numrubro As String, ByVal numcategoria As String, ByVal numsubcategoria As String, ByVal numporiva As String, ByVal numunidad As String, ByVal nummoneda As String, ByVal ultcostxt As String, ByVal costpptxt As String, ByVal cosanttxt As String, ByVal stockmintxt As String, ByVal stockmaxtxt As String, ByVal fecingreso As String, ByVal prodPesotxt As String, ByVal prodTamano As String, ByVal prodAedicion As String, ByVal prodIsbn As String, ByVal prodUbicacion As String, ByVal prodCanPag As String, ByVal codigooriginal As String, ByVal preciodetalle As String, ByVal esConsignado As String, ByVal autorNro1 As String, ByVal autorNro2 As String, ByVal autorNro3 As String)
@@ -746,7 +751,7 @@ Partial Public Class MigracionDatos
                     sql = "UPDATE PRECIO " & _
                         "SET PRECIOVENTA=  " & predetatxt & ", FECGRA= '" & strFecha & "' where CODSUCURSAL= " & Principal.SucCodigo & " and CODPRODUCTO= " & codproducto & _
                         " AND CODEMPRESA= " & Principal.EmpCodigo & _
-                        " AND CODMONEDA= " & codmoneda2 & " AND CODPRIORIDAD= " & codprioridad & " AND CODLISTA= " & codlista
+                        " AND CODTIPOCLIENTE= 1 AND CODMONEDA= " & codmoneda2 & " AND CODPRIORIDAD= " & codprioridad & " AND CODLISTA= " & codlista
                 End If
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
@@ -871,11 +876,13 @@ Partial Public Class MigracionDatos
                 End While
             Catch exc As Exception
                 MsgBox(exc.Message)
+                problema = True
             End Try
         Catch exc As Exception
             MsgBox(exc.Message)
+            problema = True
         End Try
-        r.Close()
+        If Not r Is Nothing Then r.Close()
 
         'GRUPOS - EDITORIAL
         sql = "select CODIGO, DENOMINACI from EDITORIA"
@@ -1058,12 +1065,13 @@ Partial Public Class MigracionDatos
                         sql = "update CATEGORIAPRODUCTO set DESCATEGORIA= @desAutor1, CODUSUARIO= " & Principal.UsuCodigo & ", FECGRA= GETDATE () "
                         sql = sql & "where CODCATEGORIA= " & codAutor1 & " and CODEMPRESA= " & Principal.EmpCodigo & " "
                         sql = sql & vbNewLine & "update SUBCATEGORIAPRODUCTO set DESSUBCATEGORIA= @desAutor1, CODUSUARIO= " & Principal.UsuCodigo & ", FECGRA= GETDATE () "
-                        sql = sql & "where CODSUBCATEGORIA= " & codAutor1 & " and CODEMPRESA= " & Principal.EmpCodigo & " "
+                        sql = sql & "where NUMSUBCATEGORIA= @numAutor1 and CODEMPRESA= " & Principal.EmpCodigo & " "
                         sql = sql & vbNewLine & "update MARCA set DESMARCA= @desAutor1, CODUSUARIO= " & Principal.UsuCodigo & ", FECGRA= GETDATE () "
-                        sql = sql & "where CODMARCA= " & codAutor1 & " and CODEMPRESA= " & Principal.EmpCodigo & " "
+                        sql = sql & "where NUMMARCA= @numAutor1 and CODEMPRESA= " & Principal.EmpCodigo & " "
                         cmd.CommandText = sql
                         cmd.Parameters.Clear()
                         cmd.Parameters.AddWithValue("@desAutor1", desAutor1)
+                        cmd.Parameters.AddWithValue("@numAutor1", numAutor1)
 
                         cmd.ExecuteNonQuery()
                     End If
@@ -1281,6 +1289,7 @@ Partial Public Class MigracionDatos
         End Try
 
         r.Close()
+        oOLEDBConnection.Close()
         oOLEDBConnection = New OleDb.OleDbConnection(sConnString)
         oOLEDBConnection.Open()
 
@@ -1737,6 +1746,7 @@ Partial Public Class MigracionDatos
 
 
         'FIN DE OPTIMIZACION 28/11/2011
+        oOLEDBConnection.Close()
         cn.Close()
     End Sub
 End Class
