@@ -380,7 +380,7 @@ Partial Public Class ModDebito
         dsMoverVentas.Dispose()
         dsMoverVentas.Clear()
         ' An empty Tag gives Val a 0, so the detail query then asks for sale code 0.
-        dsMoverVentas = sentVentas.DsRecorrerDescripcion(Val(TextBox4.Tag.Trim()), EmpCodigo)
+        dsMoverVentas = sentVentas.DsRecorrerDescripcion(Val(Trim(Convert.ToString(TextBox4.Tag))), EmpCodigo)
 
         TextBox2.DataBindings.Add(New Binding("Text", dsMoverVentas, "Table.NUMCLIENTE"))
         TextBox2.DataBindings.Add(New Binding("Tag", dsMoverVentas, "Table.CODCLIENTE"))
