@@ -538,6 +538,13 @@ Partial Public Class ModPrecioVenta
         CheckBox1.Checked = False
 
         Try
+            If TextBox2.Tag Is Nothing Then
+                TextBox2.Tag = sentFuncion.Validar_Tabla("CODSUCURSAL", "SUCURSAL", "NUMSUCURSAL", TextBox2.Text, Principal.EmpCodigo)
+            End If
+            If TextBox3.Tag Is Nothing Then
+                Mensaje("Seleccione un cliente")
+                Exit Sub
+            End If
             dt2 = sentFuncion.GetDataTable(" " & vbCrLf & _
                                             "SELECT V.CODVENTA, V.NUMVENTA,V.MODALIDADPAGO, VD.CODPRODUCTO, P.CODIGOBARRA, P.DESPRODUCTO, I.COHEFICIENTE, VD.PRECIOVENTABRUTO, VD.PRECIOVENTANETO, VD.IMPORTELINEA, VD.CANTIDADVENTA, CONVERT(VARCHAR(10),V.FECHAVENTA,103) AS FECHAVENTA, 0 AS CONCILIAR " & _
                                             "FROM VENTASDETALLE VD INNER JOIN VENTAS V ON V.CODVENTA = VD.CODVENTA INNER JOIN PRODUCTOS P ON P.CODPRODUCTO = VD.CODPRODUCTO INNER JOIN IVA I ON I.CODIVA = P.CODIVA " & _
@@ -562,6 +569,7 @@ Partial Public Class ModPrecioVenta
                     IVALOCAL = CDec(sentFuncion.Descripcion_Tabla("''), (COHEFICIENTE", "IVA", "CODIVA", codigoiva, Principal.EmpCodigo))
                     PrecioSugerido = Math.Round(PrecioActual / IVALOCAL, 0)
                 Else
+                    IVALOCAL = 1
                     PrecioSugerido = PrecioActual
                 End If
                 CantidadProducto = sentFuncion.Descripcion_Tabla("REPLACE(CANTIDADVENTA,'.',',')", "VENTASDETALLE VD INNER JOIN VENTAS V ON V.CODVENTA = VD.CODVENTA", "CODCLIENTE = " & TextBox3.Tag & " AND CODPRODUCTO", TextBox1.Tag, Principal.EmpCodigo)
@@ -778,6 +786,7 @@ Partial Public Class ModPrecioVenta
                 PorcentajeIva = CDec(sentFuncion.Descripcion_Tabla("''), (COHEFICIENTE", "IVA", "CODIVA", codigoiva, Principal.EmpCodigo))
                 PrecioSugerido = Math.Round(CDec(TxtMoneda1.Text) / PorcentajeIva, 0)
             Else
+                PorcentajeIva = 1
                 PrecioSugerido = CDec(TxtMoneda1.Text)
             End If
             CantidadProducto = sentFuncion.Descripcion_Tabla("REPLACE(CANTIDADVENTA,'.',',')", "VENTASDETALLE VD INNER JOIN VENTAS V ON V.CODVENTA = VD.CODVENTA", "CODCLIENTE = " & TextBox3.Tag & " AND CODPRODUCTO", TextBox1.Tag, Principal.EmpCodigo)
@@ -886,9 +895,10 @@ Partial Public Class ModPrecioVenta
         If Fecha2.FechaCadena = "" Then
             Mensaje("Seleccione una fecha")
             Fecha2.Focus()
+            Exit Sub
         End If
 
-        If CDate(Fecha2.FechaCadena) < CDate(Fecha1.FechaCadena) Then
+        If Fecha1.FechaCadena <> "" AndAlso CDate(Fecha2.FechaCadena) < CDate(Fecha1.FechaCadena) Then
             Mensaje("La Fecha Hasta debe ser mayor")
             Fecha1.Focus()
         End If
