@@ -790,11 +790,14 @@ Partial Public Class ModPrecioVentaNuevo
         Else
             If TextBox5.Text.Trim = "" Then
                 Mensaje("No se ha cargado una Venta")
-                TextBox2.Focus()
+                TextBox5.Focus()
             Else
                 If TxtMoneda1.Text.Trim = "" Then
                     Mensaje("No se ha cargado un Precio")
                     TxtMoneda1.Focus()
+                ElseIf TextBox3.Text.Trim = "" Then
+                    Mensaje("No se ha cargado un Cliente")
+                    TextBox3.Focus()
                 Else
 
                     Dim IVA As Decimal
@@ -811,11 +814,11 @@ Partial Public Class ModPrecioVentaNuevo
                     End If
 
                     CantidadProducto = CDec(sentFuncion.Descripcion_Tabla("REPLACE(CANTIDADVENTA,'.',',')", "VENTASDETALLE VD INNER JOIN VENTAS V ON V.CODVENTA = VD.CODVENTA", "CODCLIENTE = " & TextBox3.Tag & " AND CODPRODUCTO", TextBox1.Tag, Principal.EmpCodigo))
-                    TotalLinea = CantidadProducto * Val(TxtMoneda1.Text)
+                    TotalLinea = CantidadProducto * CDec(TxtMoneda1.Text)
 
-                    PrecioVentaNeto = Val(TxtMoneda1.Text) / IVA
+                    PrecioVentaNeto = CDec(TxtMoneda1.Text) / IVA
                     PrecioVentaLista = PrecioVentaNeto
-                    PrecioVentaBruto = Val(TxtMoneda1.Text)
+                    PrecioVentaBruto = CDec(TxtMoneda1.Text)
 
                     If objVentas.ModPrecioVenta(TextBox1.Tag, TotalLinea, PrecioVentaBruto, PrecioVentaNeto, PrecioVentaLista, TextBox5.Tag) Then
                         Mensaje("Se ha modificado correctamente el Precio")
@@ -864,13 +867,11 @@ Partial Public Class ModPrecioVentaNuevo
 
     Private Sub TextBox5_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox5.Validated
         If TextBox5.Text.Trim <> "" Then
-            TextBox5.Tag = sentFuncion.Validar_Tabla("CODPRIORIDAD", "PRECIOPRIORIDAD", "NUMPRIORIDAD", TextBox5.Text, Principal.EmpCodigo)
+            TextBox5.Tag = sentFuncion.Validar_Tabla("CODVENTA", "VENTAS", "NUMVENTA", TextBox5.Text, Principal.EmpCodigo)
             If TextBox5.Tag = 0 Then
                 Mensaje("Código no existe")
                 TextBox5.Focus()
 
-            Else
-                Label14.Text = sentFuncion.Descripcion_Tabla("DESPRIORIDAD", "PRECIOPRIORIDAD", "NUMPRIORIDAD", TextBox5.Text, Principal.EmpCodigo)
 
             End If
         End If
