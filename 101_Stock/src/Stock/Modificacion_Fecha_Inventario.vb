@@ -188,14 +188,14 @@ Partial Public Class Modificacion_Fecha_Inventario
         ' and saves nothing.
         If MsgBox("¿Desea modificar la fecha de Ultimo Inventario?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Modificacion Inventario") = MsgBoxResult.Yes Then
 
-            ' Only the texts are checked here, but the save sends the codes held in the Tags.
-            If TextBox2.Text = "" Then
+            ' The texts and the codes held in the Tags are checked here, since the save sends the codes.
+            If TextBox2.Text = "" OrElse Val(CStr(TextBox2.Tag)) = 0 Then
                 Mensaje("Debe definir una sucursal")
                 TextBox2.Focus()
                 Exit Sub
             End If
 
-            If TextBox3.Text = "" Then
+            If TextBox3.Text = "" OrElse Val(CStr(TextBox3.Tag)) = 0 Then
                 Mensaje("Debe definir un producto")
                 TextBox3.Focus()
                 Exit Sub
@@ -203,6 +203,11 @@ Partial Public Class Modificacion_Fecha_Inventario
             If Fecha1.Text = "" Then
                 Mensaje("Debe definir una Fecha de Ultimo inventario")
                 Fecha1.Focus()
+                Exit Sub
+            End If
+            If Not IsDate(Label4.Text.Trim) Then
+                Mensaje("El producto no tiene una fecha de Ultimo inventario")
+                TextBox3.Focus()
                 Exit Sub
             End If
 
