@@ -27,7 +27,7 @@ Partial Public Class Motivo
         Me.Refresh()
         ' The names are kept so they can be written on close. Color.Name gives "SteelBlue" for a
         ' named color but a hex ARGB string for any other color, which Color.FromName does not
-        ' recognise on load and turns into a color with all components zero.
+        ' recognise, so AColor reads that hex value on load.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -75,10 +75,10 @@ Partial Public Class Motivo
                     End If
                 End If
                 If xNode.Attributes.GetNamedItem("key").Value = "MARCAColor1" Then
-                    TopLeftColor.Color = Color.FromName(xNode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(xNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If xNode.Attributes.GetNamedItem("key").Value = "MARCAColor2" Then
-                    BottomRightColor.Color = Color.FromName(xNode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(xNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -319,7 +319,7 @@ Partial Public Class Motivo
 
     Public Sub Modificar()
         Try
-            Me.TextBox1.ReadOnly = True
+            Me.TextBox2.ReadOnly = True
             DeshabilitarBotones()
             Me.cmdGrabar.Text = "&Grabar Mod."
             Me.TextBox2.Focus()
@@ -535,9 +535,9 @@ Partial Public Class Motivo
     Private Sub TextBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox2.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                Me.TextBox1.Focus()
+                Me.TextBox3.Focus()
             Case Keys.Down
-                Me.TextBox1.Focus()
+                Me.TextBox3.Focus()
         End Select
     End Sub
     Private Sub TextBox3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox3.KeyDown
