@@ -24,8 +24,8 @@ Partial Public Class MovimientoApoyo
         'Fuerza el redibujado de la aplicación
         Me.Refresh()
         ' Color1 and Color2 are assigned only here, and _Closing writes them back. A known
-        ' colour's Name, such as "Control", is what Configuraciones reads back with
-        ' Color.FromName.
+        ' colour's Name, such as "Control", or a custom colour's hex ARGB Name, is what
+        ' Configuraciones reads back with AColor.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -92,10 +92,10 @@ Partial Public Class MovimientoApoyo
                     End If
                 End If
                 If rdrCategory.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color1" Then
-                    TopLeftColor.Color = Drawing.Color.FromName(rdrCategory.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(rdrCategory.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If rdrCategory.Attributes.GetNamedItem("key").Value = Me.Name.ToString + "Color2" Then
-                    BottomRightColor.Color = Drawing.Color.FromName(rdrCategory.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(rdrCategory.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -626,7 +626,7 @@ Partial Public Class MovimientoApoyo
             condiciones += " AND ( isnull((select MAX(ROUND(precioventa*I.COHEFICIENTE,0)) from precio PRE " _
                           & " INNER JOIN PRODUCTOS PRO ON PRO.CODPRODUCTO = P.CODPRODUCTO " _
                           & " INNER JOIN IVA I ON PRO.CODIVA = I.CODIVA " _
-                          & " WHERE PRE.CODPRODUCTO = P.CODPRODUCTO AND PRE.CODSUCURSAL = A.CODSUCURSAL),0) - A.TOTALAPOYO ) = 1 "
+                          & " WHERE PRE.CODPRODUCTO = P.CODPRODUCTO AND PRE.CODSUCURSAL = A.CODSUCURSAL),0) - A.TOTALAPOYO ) <= 1 "
         End If
 
     End Sub
@@ -945,7 +945,7 @@ Partial Public Class MovimientoApoyo
                 TextBox5.Focus()
                 e.Handled = True
             Case Keys.Down
-                TextBox1.Focus()
+                TextBox9.Focus()
                 e.Handled = True
         End Select
     End Sub
