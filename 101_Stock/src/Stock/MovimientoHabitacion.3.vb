@@ -71,11 +71,11 @@ Partial Public Class MovimientoHabitacion
                 End If
 
                 If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1" Then
-                    TopLeftColor.Color = System.Drawing.Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
 
                 If node.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2" Then
-                    BottomRightColor.Color = System.Drawing.Color.FromName(node.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(node.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -669,7 +669,7 @@ Partial Public Class MovimientoHabitacion
                 ' CLng rounds to the nearest whole number with halves going to the even one, so
                 ' 2.5 becomes 2 and 3.5 becomes 4.
                 If sentMovimiento.Eliminar(Val(TextBox1.Tag), Desc, TextBox1.Text, Fecha1.FechaCadena, Val(TextBox3.Tag), TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase _
-                                                    , ComboBox1.SelectedText, dtDetalle, UsuCodigo, EmpCodigo, CLng(TxtMoneda6.TxtMonedaBase)) Then
+                                                    , ComboBox1.Text, dtDetalle, UsuCodigo, EmpCodigo, CLng(TxtMoneda6.TxtMonedaBase)) Then
                     Limpiar()
                     CargarDatos = True
                     VerificarDatos()
