@@ -43,7 +43,8 @@ Partial Public Class MovimientoHabitacion
 				Mensaje("No existe una moneda predeterminada", WinPopup1)
 			End If
 			
-		Catch
+		Catch ex As Exception
+			Mensaje(ex.Message, WinPopup1)
 			
 		Finally
 			
@@ -67,7 +68,9 @@ Partial Public Class MovimientoHabitacion
 			End If
 			
 		Catch ex As Exception
-			
+			TxtMoneda1.TextoSQL("")
+			TxtMoneda2.TextoSQL("")
+			Mensaje(ex.Message, WinPopup1)
 		Finally
 			dt.Dispose()
 		End Try
@@ -144,6 +147,7 @@ Partial Public Class MovimientoHabitacion
 			TxtMoneda2.TextoSQL(TxtMoneda2.Text)
 			
 		Catch ex As Exception
+			If dtCodigo.Rows.Count <> 0 Then Mensaje(ex.Message, WinPopup1)
 			
 		End Try
 	End Sub
