@@ -78,7 +78,7 @@ Partial Public Class MovimientoHabitacion
                     ' instead of a duplicate being added. With estadoDetalle 2, the row at linea
                     ' is skipped.
                     For x = 1 To dtDetalle.Rows.Count
-                        If estadoDetalle = 2 And x <> linea Then
+                        If estadoDetalle = 2 And x - 1 <> linea Then
                             If dtDetalle.Rows(x - 1).Item("NUMERO") = TextBox4.Text Then
                                 estadoDetalle = 2
                                 linea = x - 1
