@@ -316,7 +316,8 @@ Partial Public Class MovimientoHabitacion2
         Dim seleccionado = False
 
         For i = 0 To cmbPersonas.Items.Count - 1
-            If cmbPersonas.Items(i).ToString().Trim() = cantidadPersonas.ToString() Then
+            Dim textoItem = cmbPersonas.Items(i).ToString().Trim()
+            If textoItem = cantidadPersonas.ToString() OrElse (cantidadPersonas = 4 AndAlso textoItem = "+3") Then
                 cmbPersonas.SelectedIndex = i
                 seleccionado = True
                 Exit For
@@ -324,8 +325,8 @@ Partial Public Class MovimientoHabitacion2
         Next
 
         If Not seleccionado AndAlso cmbPersonas.Items.Count > 0 Then
-            ' Falls back to the second item when no item's text matches the saved count.
-            cmbPersonas.SelectedIndex = 1
+            ' Falls back to the second item (or the only one) when no item's text matches the saved count.
+            cmbPersonas.SelectedIndex = Math.Min(1, cmbPersonas.Items.Count - 1)
         End If
 
         If _detalleHabitacion.CodVehiculoCaja > 0 Then
