@@ -23,9 +23,10 @@ Partial Public Class MovimientoHabitacion2
             End If
             ' The price depends on the guest count, so it is recalculated before saving so that
             ' the stored price matches the stored count.
-            precioAplicado = CalcularPrecioPorPersonas(cantidadPersonas)
+            Dim precioNuevo As Decimal = CalcularPrecioPorPersonas(cantidadPersonas)
             Dim hab As New SentHabitacion.Habitacion()
-            hab.ActualizarDatosEstadia(Principal.EmpCodigo, Principal.SucCodigo, _detalleHabitacion.CodEstadia, cantidadPersonas, codVehiculoCaja, precioAplicado)
+            hab.ActualizarDatosEstadia(Principal.EmpCodigo, Principal.SucCodigo, _detalleHabitacion.CodEstadia, cantidadPersonas, codVehiculoCaja, precioNuevo)
+            precioAplicado = precioNuevo
             ' The local copy is updated only after the database call succeeds. On an exception it
             ' keeps the previous values.
             _detalleHabitacion.CantidadPersonas = cantidadPersonas
