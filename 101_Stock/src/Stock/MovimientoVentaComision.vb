@@ -1292,6 +1292,7 @@ Partial Public Class MovimientoVentaComision
     End Sub
     Private Sub MonedaCotizacion()
         Try
+            TxtMoneda1.Text = ""
             Dim Table1 As New DataTable
             ' The rate is looked up for Fecha2, the end of the report range.
             Table1 = funcion.Moneda_Cotizacion(EmpCodigo, CLng(textbox19.Tag), Fecha2.FechaCadena).Tables("Table")
