@@ -95,6 +95,8 @@ Partial Public Class MovimientoVentaProducto
                 End If
             End If
         Next
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
     End Sub
 
     ''' <summary>Closing validates at most the box that has the focus, as Windows does (Mono's Validate checks none), not every box of the screen as Mono's close does: a box the user never left shows no message.</summary>
@@ -104,7 +106,8 @@ Partial Public Class MovimientoVentaProducto
 
     ''' <summary>
     ''' Writes the same keys back and saves the file on every close. Keys absent from the file are
-    ''' not added. Color1 and Color2 hold whatever ColorChanged last recorded.
+    ''' not added. Color1 and Color2 hold the colours set by Configuraciones or last recorded by
+    ''' ColorChanged.
     ''' </summary>
     Private Sub _Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
@@ -1061,11 +1064,12 @@ Partial Public Class MovimientoVentaProducto
     ''' <summary>
     ''' The rate is COTIZACION1VENTA from the first row for Fecha2's date, not Fecha1's. It is
     ''' fetched only when the currency is defaulted or validated, so changing Fecha2 afterwards
-    ''' leaves the earlier rate in place. If the lookup fails, TxtMoneda1 keeps its previous value,
-    ''' and an empty or zero value brings up the warning.
+    ''' leaves the earlier rate in place. If the lookup fails, TxtMoneda1 is left empty, and an
+    ''' empty or zero value brings up the warning.
     ''' </summary>
     Private Sub MonedaCotizacion()
         Try
+            TxtMoneda1.Text = ""
             Dim tablamoneda As DataTable = New DataTable
             tablamoneda = funcion.Moneda_Cotizacion(EmpCodigo, textbox19.Tag, Fecha2.FechaCadena).Tables("Table")
             TxtMoneda1.TextoSQL(tablamoneda.Rows(0).Item("COTIZACION1VENTA"))
