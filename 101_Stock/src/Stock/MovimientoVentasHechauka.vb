@@ -480,7 +480,8 @@ Partial Public Class MovimientoVentasHechauka
             ' from TextBox1.Tag.
             TextBox1.DataBindings.Add(New Binding("Tag", Predeterminado, "Table.CODMONEDA"))
             Call MonedaCotizacion()
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
             If TextBox1.Text = "" Then
                 Mensaje("No existe una moneda predeterminada, por favor ingrese una")
@@ -636,8 +637,13 @@ Partial Public Class MovimientoVentasHechauka
     End Sub
 
     Private Sub TextBox3_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox3.Validated
-        ' This runs even when the box is empty, and any branch number that is not found is cleared
+        ' An empty box is left as an open range, and any branch number that is not found is cleared
         ' along with its label.
+        If TextBox3.Text.Trim.Length = 0 Then
+            TextBox3.Tag = 0
+            Label1.Text = ""
+            Exit Sub
+        End If
         TextBox3.Tag = sentFuncion.Validar_Tabla("CODSUCURSAL", "SUCURSAL", "NUMSUCURSAL", TextBox3.Text, EmpCodigo, True)
         If TextBox3.Tag = 0 Then
             Mensaje("Sucursal no esta definida")
