@@ -335,8 +335,9 @@ Partial Public Class Nominacion
     ''' </summary>
     Private Sub TextBox4_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox4.Validated
         Dim lbl As New Label
-        ' Checks the typed number against VENTAS only while no customer is filled in yet.
-        If TextBox1.Text = "" Then
+        ' Checks the typed number against VENTAS while no customer is filled in yet or after the
+        ' number was edited by hand.
+        If TextBox1.Text = "" OrElse TextBox4.Modified Then
             Mensaje(sentFuncion.validacion_codigo_tabla_dependiente(cmdAnular, TextBox4, lbl, "CODVENTA", "VENTAS", "NUMVENTA", "ESTADO = 0 AND NUMVENTA", EmpCodigo), Nothing)
         End If
         ' An empty sale number clears the whole form, including the voucher type and the customer.
@@ -397,7 +398,7 @@ Partial Public Class Nominacion
         dt.Rows.Add(TextBox4.Tag)
         ' The type passed to the service is the first three characters of the displayed sale
         ' number.
-        Dim tipo As String = TextBox4.Text.Substring(0, 3)
+        Dim tipo As String = Microsoft.VisualBasic.Left(TextBox4.Text, 3)
         ' The invoice's voucher type is read again from VENTAS. This choice does not rest on
         ' TextBox3.
         Dim codComprobante As Integer = sentFuncion.Descripcion_Tabla("CODCOMPROBANTE", "VENTAS", "CODVENTA =" & Val(TextBox4.Tag) & " -----", 1, 1, True)
@@ -436,7 +437,6 @@ Partial Public Class Nominacion
                     Dim resultado As Boolean = Await FacturacionElectronica.Cancelacion.NominacionFE(TextBox4.Tag, TextBox2.Text, tipo)
                 Catch ex As Exception
                     MsgBox(ex.ToString)
-                    Throw
                 End Try
             Else
                 MsgBox("Esta factura aún no se encuentra aprobada, no se puede nominar")
