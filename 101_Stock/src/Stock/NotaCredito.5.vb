@@ -273,7 +273,7 @@ Partial Public Class NotaCredito
             codmoneda = TextBox6.Tag
             CotizacionMonedaProducto()
             Dim precioIva As Decimal
-            Dim cantDevuelta As Long
+            Dim cantDevuelta As Decimal
             Dim i As Integer
             Dim cantMax As Integer
             ' List price plus its VAT percent, e.g. 100 at 10% gives 110, rounded to CanDecimales.
