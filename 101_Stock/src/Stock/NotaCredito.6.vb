@@ -305,21 +305,24 @@ Partial Public Class NotaCredito
         Form.lblMensaje.Text = "Desea imprimir este Comprobante"
         Form.ShowDialog()
         If Form.DialogResult = Windows.Forms.DialogResult.Yes Then
+            nomImpresora = ""
             Try
                 dr = sentdetpc.Ultimo(TextBox3.Tag, IpMaquinaImp, EmpCodigo, SucCodigo)
                 Try
                     While dr.Read
                         nomImpresora = dr.Item("impresora")
                     End While
-                Catch
                 Finally
                     dr.Close()
                 End Try
-            Catch
-
+            Catch ex As Exception
+                MsgBox(ex.ToString)
+                Form.Dispose()
+                Exit Sub
             End Try
             If nomImpresora = "" Then
                 Mensaje("No ha seleccionado una impresora")
+                Form.Dispose()
                 Exit Sub
             End If
             Dim electronico As Int64 = sentFuncion.Validar_Tabla("Electronico", "TipoComprobante", "CodComprobante", TextBox3.Tag, EmpCodigo)
