@@ -179,21 +179,22 @@ Partial Public Class NotaCredito
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             precio = txtPrecio.Text
-                            ConteoDestajo = 5
+                            ConteoDestajo = 6
                         End If
                     Case 2
                         If detPrecio.Rows(i).Item("codtipocliente") = tipoCliente And detPrecio.Rows(i).Item("codmoneda") = TextBox6.Tag Then
                             txtPrecio.Text = detPrecio.Rows(i).Item("precioventa")
                             txtPrecio.TextoSQL(txtPrecio.Text)
                             precio = txtPrecio.Text
-                            ConteoDestajo = 5
+                            ConteoDestajo = 6
                         End If
                     Case 3
                         If detPrecio.Rows(i).Item("codtipocliente") = tipoCliente And detPrecio.Rows(i).Item("codmoneda") = TextBox15.Tag Then
                             Dim cotizacionMoneda As Decimal = TxtMoneda1.Text
                             Dim cotizacionPrecio As Decimal = TxtMoneda24.Text
                             txtPrecio.Text = Math.Round(precioVenta * cotizacionPrecio / cotizacionMoneda, candecimales)
-                            ConteoDestajo = 5
+                            precio = txtPrecio.Text
+                            ConteoDestajo = 6
                         End If
                     Case 4
                         If detPrecio.Rows(i).Item("codtipocliente") = tipoCliente And detPrecio.Rows(i).Item("codmoneda") = TextBox16.Tag Then
@@ -201,7 +202,7 @@ Partial Public Class NotaCredito
                             Dim cotizacionPrecio As Decimal = TxtMoneda24.Text
                             txtPrecio.Text = Math.Round((precioVenta * cotizacionPrecio) / cotizacionMoneda, candecimales)
                             precio = txtPrecio.Text
-                            ConteoDestajo = 5
+                            ConteoDestajo = 6
                         End If
                     Case 5
                         If detPrecio.Rows(i).Item("codtipocliente") = tipoCliente Then
@@ -209,7 +210,7 @@ Partial Public Class NotaCredito
                             Dim cotizacionPrecio As Decimal = TxtMoneda24.Text
                             txtPrecio.Text = Math.Round(precioVenta * cotizacionPrecio / cotizacionMoneda, candecimales)
                             precio = txtPrecio.Text
-                            ConteoDestajo = 5
+                            ConteoDestajo = 6
                         End If
                 End Select
             Next
@@ -299,6 +300,10 @@ Partial Public Class NotaCredito
             TextBox16.DataBindings.Add(New Binding("Tag", dsCotizacion, "Table.MONEDA2"))
 
         Catch
+            TxtMoneda1.TextoSQL("")
+            TxtMoneda2.TextoSQL("")
+            TextBox15.Tag = 0
+            TextBox16.Tag = 0
         Finally
             If TxtMoneda1.Text.Length = 0 Or TxtMoneda2.Text.Length = 0 Then
                 Mensaje("No existe una cotización cargada para la fecha " & TextBox5.Text & " , por favor ingrese una")
