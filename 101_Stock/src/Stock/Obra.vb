@@ -302,7 +302,7 @@ Partial Public Class Obra
     End Sub
     Public Sub Modificar()
         Try
-            TextBox1.ReadOnly = True
+            TextBox2.ReadOnly = True
             DeshabilitarBotones()
             cmdGrabar.Text = "&Grabar Mod."
             TextBox2.Focus()
@@ -371,6 +371,7 @@ Partial Public Class Obra
         CargarDatos = True
         If cmdGrabar.Text = "&Grabar Mod." Then
             cmdGrabar.Text = "&Grabar"
+            AsignarDataBindsBuscar(CLng(Val(TextBox1.Text)))
         Else
             Limpiar()
             VerificarDatos()
@@ -429,7 +430,7 @@ Partial Public Class Obra
     End Sub
     Public Sub Buscar()
         'buscador
-        Buscar_Tabla("OBRA O INNER JOIN CLIENTES C ON C.CODCLIENTE = O.CODCLIENTE ", " RTRIM(O.DESOBRA) ", " O.CODOBRA", " O.NUMOBRA", " Obra ", "O.CODEMPRESA = 1 ORDER BY NUMCODIGO -- ", "", "", "(RTRIM(C.APELLIDO)+' '+RTRIM(C.NOMBRE))", "Cliente", "", "", "", "", "", "", "", "")
+        Buscar_Tabla("OBRA O INNER JOIN CLIENTES C ON C.CODCLIENTE = O.CODCLIENTE ", " RTRIM(O.DESOBRA) ", " O.CODOBRA", " O.NUMOBRA", " Obra ", "O.CODEMPRESA = " & Principal.EmpCodigo & " ORDER BY NUMCODIGO -- ", "", "", "(RTRIM(C.APELLIDO)+' '+RTRIM(C.NOMBRE))", "Cliente", "", "", "", "", "", "", "", "")
         ' Campo_clave_tablas is read after the search; 0 means no row was picked.
         If Campo_clave_tablas <> 0 Then
             TextBox1.Text = Campo_clave_tablas
