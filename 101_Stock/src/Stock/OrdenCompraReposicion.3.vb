@@ -433,7 +433,7 @@ Partial Public Class OrdenCompraReposicion
                 Else
                     If Textbox4.Text = "" Then
                         Mensaje("Ingrese un Numero", WinPopup1)
-                        Fecha1.Focus()
+                        TextBox3.Focus()
                     Else
                         If Fecha1.FechaCadena = "" Then
                             Mensaje("Ingrese una Fecha", WinPopup1)
