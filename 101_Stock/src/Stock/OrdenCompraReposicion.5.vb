@@ -153,8 +153,8 @@ Namespace Stock
             If KeyAscii = 13 Then
                 Fecha1.Focus()
             End If
-            ' Unlike the other lookups, this one opens even when the box is read-only.
-            If KeyAscii = 42 Then
+            ' Like the other lookups, this one opens only when the box is not read-only.
+            If KeyAscii = 42 And TextBox7.ReadOnly = False Then
                 Buscar_Tabla("TIPOTRANSPORTE", "DESTRANSPORTE", "CODTRANSPORTE", "NUMTRANSPORTE", "Buscar Transporte", "", "", "", "", "", "", "", "", "", "", "", "")
                 If Campo_clave_tablas <> 0 Then
                     TextBox7.Tag = Campo_clave_tablas
