@@ -81,6 +81,7 @@ Partial Public Class OrdenCompraReposicion
                 limpiarDetalle()
             Next
         Catch ex As Exception
+            Mensaje(ex.Message, WinPopup1)
 
         Finally
             MakeDataStyle()
@@ -138,9 +139,9 @@ Partial Public Class OrdenCompraReposicion
                 TxtMoneda18.Text = CDec(Recorrer_Detalle.Rows(element).Item("COSTO"))
                 TxtMoneda4.Text = CDec(Recorrer_Detalle.Rows(element).Item("ULTIMOCOSTO"))
                 TxtMoneda19.Text = CDec(Recorrer_Detalle.Rows(element).Item("PORCENTAJEIVA"))
-                ' The subtotal is computed from the listed CANTIDAD and COSTO, not from the
-                ' quantity chosen above or the cost placed in TxtMoneda4.
-                TxtMoneda5.Text = Decimal.Round(Decimal.Multiply(CDec(Recorrer_Detalle.Rows(element).Item("CANTIDAD")), CDec(Recorrer_Detalle.Rows(element).Item("COSTO"))), Candecimales)
+                ' The subtotal is computed from the quantity chosen above and the cost placed
+                ' in TxtMoneda4.
+                TxtMoneda5.Text = Decimal.Round(Decimal.Multiply(CDec(TxtMoneda3.Text), CDec(TxtMoneda4.Text)), Candecimales)
 
                 TxtMoneda3.TextoSQL(TxtMoneda3.Text)
                 TxtMoneda4.TextoSQL(TxtMoneda4.Text)
@@ -174,6 +175,7 @@ Partial Public Class OrdenCompraReposicion
                 limpiarDetalle()
             Next
         Catch ex As Exception
+            Mensaje(ex.Message, WinPopup1)
 
         Finally
             ' The expiry grid selects its first row. When it is empty, it is unbound instead.
