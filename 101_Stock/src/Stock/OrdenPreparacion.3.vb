@@ -93,21 +93,27 @@ Partial Public Class OrdenPreparacion
 
                 f.lblMensaje.Text = "Desea modificar esta linea con AUTORIZACION ESPECIAL?"
                 f.ShowDialog()
+                Dim respuesta As System.Windows.Forms.DialogResult = f.DialogResult
+                f.Dispose()
 
-                If f.DialogResult = System.Windows.Forms.DialogResult.Yes Then
+                If respuesta = System.Windows.Forms.DialogResult.Yes Then
                     Dim Acceso As New AccesoAutorizado
                     Acceso.ShowDialog()
+                    Dim usuAutorizado As Object = Acceso.TextBox1.Tag
+                    Acceso.Dispose()
                     Principal.ModuloCodigo = "ModificarCargaOrdenPreparacion"
-                    ' Principal.UsuCodigo is replaced by the authorized user's code, so every
-                    ' later check in the session runs as that user.
-                    Principal.UsuCodigo = Acceso.TextBox1.Tag
-                    Dim CodPerfUsuario As Long = sentFuncion.Entrar_OpciondeMenu(Principal.UsuCodigo, Principal.ModuloCodigo, Principal.EmpCodigo, Principal.NumSistemas)
+                    Dim CodPerfUsuario As Long = sentFuncion.Entrar_OpciondeMenu(usuAutorizado, Principal.ModuloCodigo, Principal.EmpCodigo, Principal.NumSistemas)
                     ' A profile code of 0 means access was denied; leaving here skips loading the
                     ' line, so EstadoDetalle keeps its old value.
                     If CodPerfUsuario = 0 Then
                         MsgBox("Acceso Denegado... Usted no puede MODIFICAR LA CARGA comuniquese con el administrador!!!", MsgBoxStyle.Critical, "Control de Acceso")
                         Exit Sub
                     End If
+                    ' Principal.UsuCodigo is replaced by the authorized user's code, so every
+                    ' later check in the session runs as that user.
+                    Principal.UsuCodigo = usuAutorizado
+                Else
+                    Exit Sub
                 End If
             End If
         End If
@@ -226,7 +232,7 @@ Partial Public Class OrdenPreparacion
         dgDetalle.DataSource = myDataSet.tables("detPreparar")
 
 
-        If detPreparar.Rows.Count < 0 Then
+        If detPreparar.Rows.Count = 0 Then
             dgDetalle.TableStyles.Clear()
             dgDetalle.DataSource = Nothing
         End If
@@ -359,15 +365,19 @@ Partial Public Class OrdenPreparacion
                             Principal.nomImpresora = dr.Item("impresora")
                         End While
                     Catch EX As Exception
-
+                        Mensaje(EX.Message)
+                        Call Cancelar()
+                        Exit Sub
                     Finally
                         dr.Close()
                     End Try
                 Catch EX As Exception
-
+                    Mensaje(EX.Message)
+                    Call Cancelar()
+                    Exit Sub
                 End Try
-                ' Read errors above are caught with no message, so an empty number here is the
-                ' only signal that none was assigned; it cancels the operation.
+                ' Read errors above are reported and cancel the operation; an empty number here
+                ' means none was assigned, and it also cancels the operation.
                 If RTrim(TextBox29.Text) = "" Then
                     Mensaje("El comprobante del movimiento no tiene un rango de numero asignado")
                     TextBox29.Tag = 0
