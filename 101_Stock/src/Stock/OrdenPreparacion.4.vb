@@ -62,6 +62,7 @@ Partial Public Class OrdenPreparacion
                     Mensaje("Este comprobante ya fue entregado en su totalidad")
                     Me.cmdGrabar.Enabled = False
                     Cancelar()
+                    msg.Dispose()
                     Return
                 End If
                 ' Reaching here means delivery is incomplete but every line is fully prepared.
@@ -74,11 +75,13 @@ Partial Public Class OrdenPreparacion
                     ' The authorising user's code is read from the dialog's TextBox1.Tag, whether
                     ' or not the dialog reported success.
                     UsuCodigo = dt.TextBox1.Tag
+                    dt.Dispose()
                     If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
                         MsgBox("Acceso Denegado... Usted no puede MODIFICAR LA CARGA comuniquese con el administrador!!!", MsgBoxStyle.Critical, "Control de Acceso")
                         Mensaje("Este comprobante ya fue preparado")
                         Me.cmdGrabar.Enabled = False
                         Cancelar()
+                        msg.Dispose()
                         Return
                     End If
                     DeshabilitarBotones()
