@@ -144,6 +144,7 @@ Partial Public Class OrdenPreparacion
                 Dim contDetalle As Integer
                 mygrid = CType(sender, DataGrid)
                 detalle = mygrid.HitTest(e.X, e.Y)
+                contDetalle = detalle.Row
                 Linea = CInt(dgDetalle.Item(detalle.Row, 0))
                 dgDetalle.Select(detalle.Row)
                 Dim Columna As Integer ' Este Columna representaria el nº de la columna
@@ -152,7 +153,6 @@ Partial Public Class OrdenPreparacion
 
                 Columna = detalle.Column
                 If detPreparar.Rows(detalle.Row).Item("TotalPrep") = False And Columna = 9 Then
-                    detPreparar.Rows(detalle.Row).Item("TotalPrep") = True ' asigna el valor de CheckBox dentro de la DataTable
                     cantAPrepar = detPreparar.Rows(detalle.Row).Item("PendientePreparar")
                     CodArticulo = detPreparar.Rows(detalle.Row).Item("Codproducto")
                     cantVendida = detPreparar.Rows(detalle.Row).Item("CantidadVendida")
@@ -173,6 +173,7 @@ Partial Public Class OrdenPreparacion
                         Mensaje("No puede preparar una cantidad mayor a la orden.")
                         Exit Sub
                     End If
+                    detPreparar.Rows(detalle.Row).Item("TotalPrep") = True ' asigna el valor de CheckBox dentro de la DataTable
                 Else
                     If detPreparar.Rows(detalle.Row).Item("TotalPrep") = True Then
                         detPreparar.Rows(detalle.Row).Item("TotalPrep") = False ' asigna el valor de CheckBox dentro de la DataTable
@@ -396,6 +397,8 @@ Partial Public Class OrdenPreparacion
             impcabcuotas.PrintOptions.PrinterName = nomImpresora
             impcabcuotas.PrintToPrinter(1, False, 0, 0)
         End If
+        impcabcuotas.Close()
+        impcabcuotas.Dispose()
     End Sub
 
     Private Sub cmdBuscar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBuscar.Click
@@ -443,7 +446,7 @@ Partial Public Class OrdenPreparacion
                                           & "inner join PRODUCTOS P ON OPR.CODPRODUCTO = P.CODPRODUCTO " _
                                           & "WHERE OPR.CODVENTA = " + MdBuscador.Campo_clave_tablas + "  HAVING ISNULL(SUM(OPR.CANTIDAD),0) = 0 ")
         End If
-        If orden > MdBuscador.Campo1_clave Then
+        If Val(orden) > Val(MdBuscador.Campo1_clave) Then
             MsgBox("Existe una orden mayor...!!!", MsgBoxStyle.Critical, "Cambio de Orden")
             MdBuscador.Campo1_clave = orden
         End If
@@ -477,7 +480,7 @@ Partial Public Class OrdenPreparacion
                                           & "inner join PRODUCTOS P ON OPR.CODPRODUCTO = P.CODPRODUCTO " _
                                           & "WHERE OPR.CODVENTA = " + MdBuscador.Campo_clave_tablas + "  /*HAVING ISNULL(SUM(OPR.CANTIDAD),0) = 0*/ ")
         End If
-        If orden > MdBuscador.Campo1_clave Then
+        If Val(orden) > Val(MdBuscador.Campo1_clave) Then
             MsgBox("Existe una orden mayor...!!!", MsgBoxStyle.Critical, "Cambio de Orden")
             MdBuscador.Campo1_clave = orden
         End If
