@@ -301,7 +301,7 @@ Partial Public Class OrdenPreparacion
             If Not TextBox21.Tag = 0 Then
                 Label23.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox21.Text, EmpCodigo, True)
             End If
-            cmdGrabar.Enabled = True
+            cmdGrabar.Enabled = False
         End If
     End Sub
 
