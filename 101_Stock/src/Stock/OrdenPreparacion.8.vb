@@ -18,11 +18,12 @@ Partial Public Class OrdenPreparacion
     Private Sub Calculos()
         dr = sentOrdenPreparacion.Producto_Ventas(Val(TextBox9.Tag), TextBox1.Text)
 
-        ' An empty sold box becomes 0 and skips the whole check. The reader is still closed below
-        ' on both paths.
+        Try
+        ' An empty sold box becomes 0 and is then filled from the sales reader. The reader is
+        ' closed below on every path.
         If TxtMoneda3.Text = ("") Then
             TxtMoneda3.Text = 0
-        Else
+        End If
             ' Each row overwrites the box, so only the last row's CANTIDADVENTA is kept.
             While dr.Read
                 'cantVendida, cantidad de productos que se vendieron
@@ -50,9 +51,9 @@ Partial Public Class OrdenPreparacion
                 cantPreparada = detPreparar.Rows(Linea - 1)("CantidadPreparada")
                 TxtMoneda13.Focus()
             End If
-        End If
-
-        dr.Close()
+        Finally
+            dr.Close()
+        End Try
 
     End Sub
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
@@ -112,10 +113,12 @@ Partial Public Class OrdenPreparacion
                 ' Lines with nothing pending delivery are never touched by the tick.
                 If detPreparar.Rows(fila - 1)("PendienteEntregar") > 0 Then
                     ' When the prepared quantity exceeds what is still pending delivery, the line
-                    ' gets sold minus delivered, whoever holds it. For example, 10 sold and 4
-                    ' delivered gives 6.
+                    ' gets sold minus delivered, unless another user holds it. For example, 10 sold
+                    ' and 4 delivered gives 6.
                     If CantidadPreparada > pendienteEntregar Then
-                        detPreparar.Rows(fila - 1)("CantidadApreparar") = detPreparar.Rows(fila - 1)("CantidadVendida") - detPreparar.Rows(fila - 1)("CantidadEntregada")
+                        If detPreparar.Rows(fila - 1)("CodUsuario") = 0 Or (detPreparar.Rows(fila - 1)("CodUsuario") = UsuCodigo) Then
+                            detPreparar.Rows(fila - 1)("CantidadApreparar") = detPreparar.Rows(fila - 1)("CantidadVendida") - detPreparar.Rows(fila - 1)("CantidadEntregada")
+                        End If
                     Else
                         If detPreparar.Rows(fila - 1)("PendientePreparar") <> 0 Then
                             codUsuario = detPreparar.Rows(fila - 1)("CodUsuario")
