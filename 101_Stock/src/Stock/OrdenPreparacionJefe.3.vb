@@ -59,7 +59,7 @@ Partial Public Class OrdenPreparacionJefe
             TextBox9.Focus()
         ElseIf TxtMoneda13.Text = "" Then
             Mensaje("Ingrese la cantidad a Preparar.")
-            TxtMoneda11.Focus()
+            TxtMoneda13.Focus()
         ElseIf TextBox32.Text = "" Then
             Mensaje("Debe ingresar el Punto de Preparación")
             TextBox32.Focus()
@@ -67,7 +67,7 @@ Partial Public Class OrdenPreparacionJefe
             MakeDataSet()
             MakeDataStyle()
             dgDetalle.DataSource = myDataSet.tables("detPreparar")
-            If detPreparar.Rows.Count < 0 Then
+            If detPreparar.Rows.Count = 0 Then
                 dgDetalle.TableStyles.Clear()
                 dgDetalle.DataSource = Nothing
             End If
@@ -267,7 +267,7 @@ Partial Public Class OrdenPreparacionJefe
                 Mensaje("El número de comprobante ya existe." & vbCrLf & "Verifique rango de comprobante.")
                 Exit Sub
             Else
-                Dim Cir As New AccesoAutorizado
+                Using Cir As New AccesoAutorizado
                 Cir.ShowDialog()
                 Dim resu1 As Long
                 Dim resu3 As Integer
@@ -345,6 +345,7 @@ Partial Public Class OrdenPreparacionJefe
                 Else 'si no puede grabar el registro
                     MsgBox("Acceso Denegado... Usted no puede grabar este comprobante!!!", MsgBoxStyle.Critical, "Control de Acceso")
                 End If
+                End Using
             End If
         End If
     End Sub
