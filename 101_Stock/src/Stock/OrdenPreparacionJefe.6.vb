@@ -166,9 +166,8 @@ Partial Public Class OrdenPreparacionJefe
         ' prepared 7 and another sold 5 and prepared 3 give 10 = 10, so Preparado becomes True.
         If CantVenta <> CantPrep Then
             Preparado = False
-            ' Preparado2 is updated only while the totals differ. Sold 10 and prepared 4 gives
-            ' True; sold 10 and prepared 0 gives False. When the totals match it keeps whatever
-            ' value it had before.
+            ' While the totals differ, sold 10 and prepared 4 gives Preparado2 True; sold 10 and
+            ' prepared 0 gives False. When the totals match it is set to False.
             If CantPrep = 0 Then
                 Preparado2 = False
             Else
@@ -176,6 +175,7 @@ Partial Public Class OrdenPreparacionJefe
             End If
         Else
             Preparado = True
+            Preparado2 = False
         End If
     End Sub
     Private Sub ImprimirComprobante()
@@ -236,7 +236,7 @@ Partial Public Class OrdenPreparacionJefe
         End If
     End Sub
     Sub CantidadCopias()
-        Dim puntoExp As Integer
+        Dim puntoExp As String
         puntoExp = InputBox("Ingrese el Punto de Expedición", "Impresion")
         If IsNumeric(puntoExp) Then
             puntoExp = InputBox("Ingrese la cantidad de copias", "Impresión")
@@ -256,18 +256,18 @@ Partial Public Class OrdenPreparacionJefe
         Me.Label66.Text = nomImpresora
         Dim Bins As String
         Dim CantCopias As Integer = 0
-        CantCopias = InputBox("Ingrese la cantidad de copias", "Impresion")
+        CantCopias = Val(InputBox("Ingrese la cantidad de copias", "Impresion"))
         If Not IsNumeric(CantCopias) Then
-            CantCopias = InputBox("Ingrese la cantidad de copias", "Impresión")
+            CantCopias = Val(InputBox("Ingrese la cantidad de copias", "Impresión"))
         Else
             If CantCopias <= 0 Then
                 MessageBox.Show("Ingrese la cantidad Cantidad mayor a 0")
-                CantCopias = InputBox("Ingrese la cantidad de copias", "Impresión")
+                CantCopias = Val(InputBox("Ingrese la cantidad de copias", "Impresión"))
             End If
         End If
         If CantCopias <= 0 Then
             MessageBox.Show("Ingrese la cantidad Cantidad mayor a 0")
-            CantCopias = InputBox("Ingrese la cantidad de copias", "Impresión")
+            CantCopias = Val(InputBox("Ingrese la cantidad de copias", "Impresión"))
         End If
         Try
             Bins = direc.Substring(direc.Length - 3, 3)
