@@ -310,7 +310,7 @@ Partial Public Class OrdenPreparacionJefe
             If Not (TextBox21.Tag = 0) Then
                 Label23.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox21.Text, EmpCodigo, True)
             End If
-            cmdGrabar.Enabled = True
+            cmdGrabar.Enabled = False
         End If
     End Sub
 
