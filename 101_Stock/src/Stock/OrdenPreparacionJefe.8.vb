@@ -34,6 +34,7 @@ Partial Public Class OrdenPreparacionJefe
     ''' </summary>
     Private Sub Calculos()
         dr = sentOrdenPreparacion.Producto_Ventas(Val(TextBox9.Tag), TextBox1.Text)
+        Try
 
         ' When the sold-quantity box is empty, it is set to 0 and the limit check is skipped.
         If TxtMoneda3.Text = "" Then
@@ -71,7 +72,9 @@ Partial Public Class OrdenPreparacionJefe
         End If
 
         ' The reader is closed on both branches, including the one where nothing was read.
+        Finally
         dr.Close()
+        End Try
     End Sub
 
     ''' <summary>
