@@ -756,12 +756,19 @@ Partial Public Class OrdenProdEditarFormula
                 TextBox10.Text = dtDatos.Rows(0).Item("DESPRODUCTO")
                 TextBox10.Tag = dtDatos.Rows(0).Item("CODMONEDA")
                 DecimalCotizacionProducto()
+                TxtMoneda15.Text = ""
                 CotizacionMonedaProducto()
                 TxtMoneda18.Text = CType(dtDatos.Rows(0).Item("ULTIMOCOSTO"), Decimal)
                 TxtMoneda19.Text = CType(dtDatos.Rows(0).Item("COSTOPP"), Decimal)
                 TxtMoneda18.TextoSQL(TxtMoneda18.Text)
                 TxtMoneda19.TextoSQL(TxtMoneda19.Text)
                 If TextBox10.Tag <> TextBox6.Tag Then
+                    If Not IsNumeric(TxtMoneda15.Text) OrElse Not IsNumeric(TxtMoneda1.Text) OrElse CType(TxtMoneda1.Text, Decimal) = 0 Then
+                        Mensaje("No existe una cotización cargada para la fecha " & Fecha1.FechaCadena & " , por favor ingrese una", WinPopup1)
+                        limpiarDetalle()
+                        TextBox9.Focus()
+                        Exit Sub
+                    End If
                     costo = CType(TxtMoneda18.Text, Decimal)
                     costoPromedio = CType(TxtMoneda19.Text, Decimal)
                     cotiproducto = CType(TxtMoneda15.Text, Decimal)
