@@ -332,7 +332,7 @@ Partial Public Class OrdenProduccion
         If e.KeyCode = Keys.Up Then
             ' Up/Down walk the header fields in the same order Enter uses in the KeyPress
             ' handlers.
-            TxtMoneda3.Focus()
+            TxtMoneda4.Focus()
         ElseIf e.KeyCode = Keys.Down Then
             TextBox3.Focus()
         End If
