@@ -28,10 +28,12 @@ Partial Public Class OrdenProduccion
                         TextBox4.Text = ""
                     End If
                 Catch
+                    TextBox4.Text = ""
                 Finally
                     dr.Close()
                 End Try
             Catch
+                TextBox4.Text = ""
             End Try
 
             ' An empty number means no range was found. Tag is reset to 0 so the voucher counts as
@@ -228,6 +230,9 @@ Partial Public Class OrdenProduccion
             Formulario.PrintToPrinter(1, False, 0, 0)
         Catch ex As Exception
             Mensaje("El nombre de impresora especificada no es válida")
+        Finally
+            Formulario.Close()
+            Formulario.Dispose()
         End Try
     End Sub
     Private Sub TextBox14_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox14.KeyDown
@@ -323,7 +328,8 @@ Partial Public Class OrdenProduccion
         Finally
             MakeStyleProductos()
             Dim codigoproducto As String
-            Dim pos, posi, posicion, canti, cantimateria As Long
+            Dim pos, posi, posicion As Long
+            Dim canti, cantimateria As Decimal
             posicion = 0
             If dtProductos.Rows.Count Then
                 pos = 0
@@ -343,13 +349,14 @@ Partial Public Class OrdenProduccion
                     If dtMateriaPrima.DefaultView.Item(i).Item("CODPRODUCTO") = codigoproducto Then
                         canti += dtMateriaPrima.DefaultView.Item(i).Item("CANTIDAD")
                     Else
-                        pos = 0
                         cantimateria = sentOrdenProduccion.StockDeProd(Val(codigoproducto), depsalida, EmpCodigo)
                         If canti > cantimateria Then
                             TxtMoneda6.TextoSQL(canti - cantimateria)
                         End If
                         canti = 0
                         canti += dtMateriaPrima.DefaultView.Item(i).Item("CANTIDAD")
+                        codigoproducto = dtMateriaPrima.DefaultView.Item(i).Item("CODPRODUCTO")
+                        pos = 1
                     End If
                     ' The For bound is evaluated once, so decrementing posicion does not shorten
                     ' the loop.
@@ -476,6 +483,8 @@ Partial Public Class OrdenProduccion
             ' Prints the page range picked in the dialog, which AllowSomePages enables.
             reportey.PrintToPrinter(1, False, PrintDialog1.PrinterSettings.FromPage, PrintDialog1.PrinterSettings.ToPage)
         End If
+        reportey.Close()
+        reportey.Dispose()
     End Sub
     Function ImpEtiquetas() As DataSet
         Dim Cambiar As New Funcion.Sistema
