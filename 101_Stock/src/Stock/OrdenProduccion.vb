@@ -114,8 +114,10 @@ Partial Public Class OrdenProduccion
             Else
                 ' Only the "&Grabar" caption inserts. In "&Grabar Mod." mode nothing is written
                 ' here, and the caption is only reset below.
+                Dim grabado As Boolean = False
                 If cmdGrabar.Text = "&Grabar" Then
                     If sentOrdenProduccion.Insertar(TextBox2.Tag, TextBox3.Tag, TextBox5.Tag, TextBox6.Text, TextBox7.Text, TextBox8.Tag, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, dtProductos, dtMateriaPrima, IpMaquina, UsuCodigo, EmpCodigo, depsalida, TextBox4.Text) Then
+                        grabado = True
                         Mensaje("Registro guardado correctamente")
                     Else
                         Mensaje("El registro no se ha guardado")
@@ -135,11 +137,12 @@ Partial Public Class OrdenProduccion
                     AsignarDataBinds(ds)
                 End If
                 Dim a As Integer
-                ' Three copies are printed on every save, including the "&Grabar Mod." path and a
-                ' failed insert.
-                For a = 1 To 3
-                    ImprimirOrdenProduccion()
-                Next
+                ' Three copies are printed only after a successful insert.
+                If grabado Then
+                    For a = 1 To 3
+                        ImprimirOrdenProduccion()
+                    Next
+                End If
                 Button1.Visible = True
                 ' The index found in dtcodigo is used as a position in ds "Table", so both must
                 ' list orders in the same order. If nothing matches, y ends at Count + 1 and the
@@ -531,8 +534,11 @@ Partial Public Class OrdenProduccion
                         Else
                             ' Material Lin values are renumbered 1..n after the delete. Product
                             ' LIN values are renumbered below.
+                            Dim nLin As Integer = 0
                             For xLinea = 0 To dtMateriaPrima.Rows.Count - 1
-                                dtMateriaPrima.Rows(xLinea).Item("Lin") = xLinea + 1
+                                If dtMateriaPrima.Rows(xLinea).RowState = DataRowState.Deleted Then Continue For
+                                nLin += 1
+                                dtMateriaPrima.Rows(xLinea).Item("Lin") = nLin
                             Next
                         End If
                     Catch ex As Exception
@@ -540,14 +546,18 @@ Partial Public Class OrdenProduccion
                     End Try
 
 
+                    Dim nProd As Integer = 0
                     For xLinea = 0 To dtProductos.Rows.Count - 1
-                        dtProductos.Rows(xLinea).Item("Lin") = xLinea + 1
+                        If dtProductos.Rows(xLinea).RowState = DataRowState.Deleted Then Continue For
+                        nProd += 1
+                        dtProductos.Rows(xLinea).Item("Lin") = nProd
                     Next
 
 
                     If dtMateriaPrima.Rows.Count > 0 Then
                         Dim k As Long = dtMateriaPrima.DefaultView.Count
                         For i = 0 To dtMateriaPrima.Rows.Count - 1
+                            If dtMateriaPrima.Rows(i).RowState = DataRowState.Deleted Then Continue For
                             Dim carga As String = dtMateriaPrima.Rows(i).Item("linn")
                             If dtMateriaPrima.Rows(i).Item("linn") > XLx + 1 Then
                                 dtMateriaPrima.Rows(i).Item("linn") = CInt(dtMateriaPrima.Rows(i).Item("linn")) - 1
