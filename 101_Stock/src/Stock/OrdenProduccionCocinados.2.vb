@@ -297,6 +297,7 @@ Partial Public Class OrdenProduccionCocinados
 
             AgregarNuevaMateriaPrima()
         Catch ex As Exception
+            If dgMateriaPrima.CurrentRowIndex >= 0 Then Mensaje(ex.Message, WinPopup1)
 
         End Try
     End Sub
@@ -308,6 +309,7 @@ Partial Public Class OrdenProduccionCocinados
             Dim totalcalculo As String = ""
             Dim codPrimerProducto As String = ""
             Dim codReceta As String = ""
+            Dim cantidadIngrediente As String = ""
 
             Dim diferencia As Decimal = 0
 
@@ -328,10 +330,10 @@ Partial Public Class OrdenProduccionCocinados
                 If cantidadNueva <> cantidadFormula Then
                     diferencia = CDec(cantidadFormula) / CDec(cantidadNueva)
                     If dtMateriaPrima.Rows(n).Item("lin") <> 1 Then
-                        cantidadFormula = funcion.Descripcion_Tabla("''),CANTIDAD", "PRODUCCIONRECETADET", "CODRECETA = " & codReceta & " AND CODPRODUCTO = " & dtMateriaPrima.Rows(n).Item("CODPRODUCTO") & " ---", "---", EmpCodigo)
-                        cantidadFormula = cantidadFormula.Replace(".", ",")
+                        cantidadIngrediente = funcion.Descripcion_Tabla("''),CANTIDAD", "PRODUCCIONRECETADET", "CODRECETA = " & codReceta & " AND CODPRODUCTO = " & dtMateriaPrima.Rows(n).Item("CODPRODUCTO") & " ---", "---", EmpCodigo)
+                        cantidadIngrediente = cantidadIngrediente.Replace(".", ",")
                         costo = CStr(dtMateriaPrima.Rows(n).Item("COSTO"))
-                        cantidadCalculada = CDec(cantidadFormula * diferencia)
+                        cantidadCalculada = CDec(cantidadIngrediente * diferencia)
                         dtMateriaPrima.Rows(n).Item("CANTIDAD") = Math.Round(cantidadCalculada, 5)
                         costoCalculado = CDec(costo * cantidadCalculada)
                         dtMateriaPrima.Rows(n).Item("TOTAL") = Math.Round(costoCalculado, 5)
@@ -346,6 +348,7 @@ Partial Public Class OrdenProduccionCocinados
             dgMateriaPrima.DataSource = dtMateriaPrima
             RecalcularCostos()
         Catch ex As Exception
+            Mensaje(ex.Message, WinPopup1)
 
         End Try
     End Sub
