@@ -90,7 +90,8 @@ Partial Public Class OrdenProduccionCocinados
             Else
                 Return True
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
             Return False
         End Try
     End Function
@@ -115,7 +116,8 @@ Partial Public Class OrdenProduccionCocinados
             Else
                 Return True
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
             Return False
         End Try
     End Function
