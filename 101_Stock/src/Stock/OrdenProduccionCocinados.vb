@@ -94,7 +94,7 @@ Partial Public Class OrdenProduccionCocinados
     ''' </summary>
     Private Sub TextBox2_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles TextBox2.KeyDown
         If e.KeyCode = Keys.Up Then
-            Me.TxtMoneda3.Focus()
+            Me.TxtMoneda4.Focus()
         ElseIf e.KeyCode = Keys.Down Then
             Me.TextBox3.Focus()
         End If
