@@ -243,8 +243,8 @@ Partial Public Class OrdenProduccionDerivado
             dtFormulaK.Rows(0).Item("total") = nCant
             dtProductos.Rows(0).Item("COSTO") = Math.Round(cant, 5)
             t1 = cant * canBase
-            dtProductos.Rows(0).Item("TOTAL") = Math.Round(t1)
-            TxtMoneda9.TextoSQL(Math.Round(t1))
+            dtProductos.Rows(0).Item("TOTAL") = Math.Round(t1, canDecimalesRedondeo)
+            TxtMoneda9.TextoSQL(Math.Round(t1, canDecimalesRedondeo))
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
