@@ -93,8 +93,12 @@ Partial Public Class OrdenProduccionfabrica
                 ' Set to -1 so that no row counts as selected afterwards.
                 linea = -1
                 Try
-                    dtProductos.Rows.Clear()
-                    dtMateriaPrima.Rows.Clear()
+                    dtProductos.Rows.RemoveAt(fila)
+                    For fila = 0 To dtProductos.Rows.Count - 1
+                        dtProductos.Rows(fila).Item("LIN") = fila + 1
+                    Next
+                    CargarMateriaPrima()
+                    Totales()
                 Catch ex As Exception
                     Mensaje("Seleccione una Linea!", WinPopup1)
                 End Try
