@@ -156,7 +156,7 @@ Partial Public Class OrdenProduccionPasta
 
                     ' No local stock, so the whole amount is taken from other branches in the
                     ' order the query returns them.
-                    If stock = 0 Then
+                    If stock <= 0 Then
                         diferencia = cantidad
                         dtStockMateriaPrima.Rows.Clear()
                         dtStockMateriaPrima = sentOrdenProduccion.DsMateriaPrimaSucursal(Val(TextBox11.Tag), Val(TextBox2.Tag))
@@ -588,7 +588,7 @@ Partial Public Class OrdenProduccionPasta
     ''' TxtMoneda3, TxtMoneda4, and back to TextBox2.
     ''' </summary>
     Private Sub TextBox2_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox2.KeyDown
-        If e.KeyCode = Keys.Up Then TxtMoneda3.Focus() Else If e.KeyCode = Keys.Down Then TextBox3.Focus()
+        If e.KeyCode = Keys.Up Then TxtMoneda4.Focus() Else If e.KeyCode = Keys.Down Then TextBox3.Focus()
     End Sub
 
     Private Sub TextBox3_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox3.KeyDown
