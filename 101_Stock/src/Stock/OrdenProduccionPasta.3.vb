@@ -254,8 +254,9 @@ Partial Public Class OrdenProduccionPasta
                     Dim CodComprobanteOrdenProdEntrada = funcion.Validar_Tabla("CODCOMPROBANTEINGRESO", "CONFIGURARCOMPPRODUCCION", "CODCOMPROBANTEORDEN", CStr(TextBox3.Tag), EmpCodigo)
                     If (CodComprobanteOrdenProdEntrada = 0) Then
                         MsgBox("Favor cargar comprobante para ingreso en Configuracion de Producción", MsgBoxStyle.Exclamation, "Orden Producción")
-                        ' Return inside Try still runs the Finally block, which then judges
-                        ' TextBox4 as it stands from before this check.
+                        ' Return inside Try still runs the Finally block, which then sees the
+                        ' blank number and clears the voucher choice.
+                        TextBox4.Text = ""
                         Return
                     End If
 
