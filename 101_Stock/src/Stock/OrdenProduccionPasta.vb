@@ -189,9 +189,11 @@ Partial Public Class OrdenProduccionPasta
 
             Me.TxtMoneda1.DataBindings.Clear()
             Me.TxtMoneda2.DataBindings.Clear()
+            Me.TxtMoneda1.Text = ""
+            Me.TxtMoneda2.Text = ""
 
             ' The same snapshot pattern applies here: the binding copies the first row's rates
-            ' into the boxes and is cleared at once. Any failure is swallowed by the empty Catch.
+            ' into the boxes and is cleared at once. On any failure the Catch sets both rates to 0.
             Me.TxtMoneda1.DataBindings.Add(New Binding("Text", dt, "Table.Cotizacion1venta"))
             Me.TxtMoneda2.DataBindings.Add(New Binding("Text", dt, "Table.Cotizacion2venta"))
 
@@ -202,6 +204,11 @@ Partial Public Class OrdenProduccionPasta
             Me.TxtMoneda2.TextoSQL(Me.TxtMoneda2.Text)
 
         Catch
+
+            Me.TxtMoneda1.DataBindings.Clear()
+            Me.TxtMoneda2.DataBindings.Clear()
+            Me.TxtMoneda1.Text = "0"
+            Me.TxtMoneda2.Text = "0"
 
         Finally
 
