@@ -81,7 +81,7 @@ Partial Public Class OrdenProduccionPreMezclaDerivados
 
     ''' <summary>
     ''' Same loading as AsignarDataBinds, but the order number already in TextBox1 is used as is.
-    ''' estadoDetalle is not reset here.
+    ''' estadoDetalle is reset to 0 before the products are loaded.
     ''' </summary>
     Private Sub AsignarDataBindsBuscar(ByVal parametro_busqueda As Long)
         LimpiarDatabinds()
@@ -135,6 +135,7 @@ Partial Public Class OrdenProduccionPreMezclaDerivados
         TxtMoneda1.TextoSQL(TxtMoneda1.Text)
         TxtMoneda2.TextoSQL(TxtMoneda2.Text)
 
+        estadoDetalle = 0
         CargarProductos()
 
     End Sub
@@ -185,6 +186,8 @@ Partial Public Class OrdenProduccionPreMezclaDerivados
             ds = funcion.Moneda_Cotizacion(EmpCodigo, Me.TextBox8.Tag, Me.Fecha1.FechaCadena)
             TxtMoneda1.DataBindings.Clear()
             TxtMoneda2.DataBindings.Clear()
+            TxtMoneda1.Text = ""
+            TxtMoneda2.Text = ""
 
             ' The binding is used only to copy the first row of the rate lookup into each box.
             ' Clearing it right after keeps the text but detaches the boxes from ds.
@@ -197,6 +200,10 @@ Partial Public Class OrdenProduccionPreMezclaDerivados
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
 
         Catch
+            TxtMoneda1.DataBindings.Clear()
+            TxtMoneda2.DataBindings.Clear()
+            TxtMoneda1.Text = "0"
+            TxtMoneda2.Text = "0"
         Finally
             ' This runs even when the lookup throws, because the Catch swallows the error. It
             ' warns only when a box holds exactly "0".
