@@ -559,7 +559,7 @@ Partial Public Class OrdenProduccionPreMezclaDerivados
     Private Sub TextBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox2.KeyDown
 
         If e.KeyCode = Keys.Up Then
-            TxtMoneda3.Focus()
+            TxtMoneda4.Focus()
         ElseIf e.KeyCode = Keys.Down Then
             TextBox3.Focus()
         End If
