@@ -222,6 +222,7 @@ Partial Public Class OrdenProduccionPreMezclaDerivados
             'Referente a verificar los nros. comprobante para el punto de esxpedicion
             If Not TextBox3.Tag = 0 Then
                 nomImpresora = ""
+                Dim errorConsulta As Boolean = False
                 Try
                     nomImpresora = funcion.Descripcion_Tabla("IMPRESORA", "DETPC", "CODSUCURSAL = " & codSucursalPertenece & " AND CODCOMPROBANTE = " & TextBox3.Tag & " AND IP", IpMaquina, EmpCodigo)
                     If funcion.Validar_Tabla_cod_string("ULTIMO", "DETPC", "CODSUCURSAL = " & codSucursalPertenece & " AND CODCOMPROBANTE = " & TextBox3.Tag & " AND IP", IpMaquina, EmpCodigo) = True Then
@@ -236,6 +237,7 @@ Partial Public Class OrdenProduccionPreMezclaDerivados
                         End If
                     End If
                 Catch ex As Exception
+                    errorConsulta = True
                     Mensaje("A ocurrido un error con el nombre de impresora y el último número de comprobante", WinPopup1)
                     nomImpresora = ""
                     TextBox3.Tag = 0
@@ -244,7 +246,9 @@ Partial Public Class OrdenProduccionPreMezclaDerivados
                     TextBox4.Text = ""
                 Finally
                     If TextBox4.Text = "" Then
-                        Mensaje("Este comprobante no tiene un rango de número asignado", WinPopup1)
+                        If Not errorConsulta Then
+                            Mensaje("Este comprobante no tiene un rango de número asignado", WinPopup1)
+                        End If
                         nomImpresora = ""
                         TextBox3.Tag = 0
                         TextBox3.Text = ""
