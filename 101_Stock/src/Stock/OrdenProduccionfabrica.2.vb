@@ -142,11 +142,11 @@ Partial Public Class OrdenProduccionfabrica
                         dt = sentOrdenProduccion.DsMateriaPrimaFormula(mcodForm, Val(TextBox2.Tag), EmpCodigo, TxtMoneda3.TxtMonedaBase)
                         'Traigo los datos para llenar los campos
                         'para traer el costo de la materia prima 
-                        costo = 0
                         cantidad = 0
                         aux = 0
                         For i As Integer = 0 To dt.Rows.Count - 1
                             rendimiento = 0
+                            costo = 0
                             mcodProducto = dt.Rows(i)("PRODUCTO")
                             TextBox9.Tag = mcodProducto
                             TextBox9.Text = funcion.Descripcion_Tabla("CODIGOBARRA", "PRODUCTOS", "CODPRODUCTO", mcodProducto, EmpCodigo)
