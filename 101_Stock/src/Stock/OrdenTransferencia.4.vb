@@ -507,8 +507,8 @@ Partial Public Class OrdenTransferencia
             Exit Sub
         End If
         ' The limit is checked before MakeDataSet, so this path never adds a 23rd line. The check
-        ' also runs while an existing line is being edited.
-        If detOrdenCompra.Rows.Count = 22 Then
+        ' is skipped while an existing line is being edited.
+        If detOrdenCompra.Rows.Count = 22 AndAlso EstadoDetalle <> 2 Then
             Mensaje("Solo puede ingresar 22 productos en el detalle")
             Exit Sub
         End If
