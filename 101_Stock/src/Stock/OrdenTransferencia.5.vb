@@ -66,7 +66,7 @@ Partial Public Class OrdenTransferencia
 
         ' An order whose ESTADO is 1 has been accepted and is locked against modification.
         ' Eliminar applies the same rule.
-        If sentFuncion.Validar_Tabla("ESTADO", "ORDENCOMPRA", "CODORDENCOMPRA", Val(TextBox1.Text), Principal.EmpCodigo, True) = 1 Then
+        If Val(TextBox8.Text) = 1 Then
             Mensaje("Este Comprobante no puede ser modificado por que ya fue aceptado.")
             Exit Sub
         End If
@@ -197,7 +197,7 @@ Partial Public Class OrdenTransferencia
 
     Private Sub Eliminar()
 
-        If sentFuncion.Validar_Tabla("ESTADO", "ORDENCOMPRA", "CODORDENCOMPRA", Val(TextBox1.Text), Principal.EmpCodigo, True) = 1 Then
+        If Val(TextBox8.Text) = 1 Then
             Mensaje("Este Comprobante no puede ser eliminado por que ya fue aceptado.")
             cmdNuevo.Focus()
             Exit Sub
