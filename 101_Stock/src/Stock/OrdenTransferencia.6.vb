@@ -317,7 +317,7 @@ Partial Public Class OrdenTransferencia
         NewDatos = NewDatos.Replace(".", "")
         NewDatos = NewDatos.Replace(",", ".")
         NewDatos = NumeroSQL(NewDatos)
-        If NewDatos = "0" Then
+        If Decimal.Parse(NewDatos, System.Globalization.CultureInfo.InvariantCulture) = 0D Then
             NewDatos = "1"
         End If
 
@@ -325,7 +325,7 @@ Partial Public Class OrdenTransferencia
         If Principal.CALCIVA = 0 Then
             BuscarDatos = TxtMoneda19.Text
         Else
-            BuscarDatos = CDec(TxtMoneda22.Text)
+            BuscarDatos = If(TxtMoneda22.Text.Trim = "", "0", CStr(CDec(TxtMoneda22.Text)))
         End If
 
         BuscarDatos = BuscarDatos.Replace(".", "")
@@ -511,6 +511,7 @@ Partial Public Class OrdenTransferencia
 
 
             Principal.nomImpresora = ""
+            TextBox4.Text = ""
             Try
                 dr = sentdetpc.Ultimo(CLng(TextBox3.Tag), Principal.IpMaquina, Principal.EmpCodigo, CLng(TextBox17.Tag))
                 Try
@@ -519,12 +520,13 @@ Partial Public Class OrdenTransferencia
                         Principal.nomImpresora = dr("impresora")
                         TextBox4.Text = numero
                     End While
-                Catch
                 Finally
                     dr.Close()
                 End Try
-            Catch
-
+            Catch ex As Exception
+                Mensaje(ex.Message)
+                TextBox3.Focus()
+                Exit Sub
             End Try
             If TextBox4.Text = "" Then
                 Mensaje("Este comprobante no tiene un rango de numero asignado")
