@@ -35,11 +35,11 @@ Partial Public Class OrdenTransferencia
                 End If
                 'Colores
                 If nod.Attributes.GetNamedItem("key").Value = "OrdenTransferenciaColor1" Then
-                    ' An unrecognised name gives a colour whose ARGB values are all zero.
-                    TopLeftColor.Color = Color.FromName(nod.Attributes.GetNamedItem("value").Value.ToString)
+                    ' An unrecognised name that is not a hex ARGB value gives a colour whose ARGB values are all zero.
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nod.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nod.Attributes.GetNamedItem("key").Value = "OrdenTransferenciaColor2" Then
-                    BottomRightColor.Color = Color.FromName(nod.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nod.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -141,6 +141,7 @@ Partial Public Class OrdenTransferencia
                     ' Rounds to canDecimales digits, so 20.456 with 2 decimals shows as 20.46.
                     Me.TxtMoneda4.Text = Math.Round(total, canDecimales)
                     Me.TxtMoneda4.TextoText(Me.TxtMoneda4.Text)
+                    Me.TxtMoneda5.Text = Math.Round(total, canDecimales) * cantidad
 
                 End If
 
@@ -158,7 +159,7 @@ Partial Public Class OrdenTransferencia
                 limpiarDetalle()
             Loop
         Finally
-            dr.Close()
+            dsDetalleVenta.Close()
             MakeDataStyle()
             Try
                 ' A nonzero count counts as True. Lines are bound and the last one selected; with
@@ -185,8 +186,7 @@ Partial Public Class OrdenTransferencia
 
     Private Sub TopLeftColor_ColorChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged
         Me.Refresh()
-        ' Configuraciones passes this Name to Color.FromName, so it must be a colour name to read
-        ' back.
+        ' Configuraciones reads this Name back as a colour name or as a hex ARGB value.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
