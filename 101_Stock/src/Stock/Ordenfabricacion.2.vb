@@ -326,7 +326,7 @@ Partial Public Class Ordenfabricacion
                     ' being edited. When editing, that row is skipped so a line can keep its own
                     ' code.
                     If EstadoDetalle = 2 And i <> Me.Linea Then
-                        If detAjustes.Rows(i - 1)("codigo") = TextBox9.Text Then
+                        If detAjustes.Rows(i - 1)("Descripcion") = TextBox9.Text Then
                             texto = "Ya existe este codigo en el detalle...!"
                             Call Mensaje(texto, WinPopup1)
                             ' Focus stays on the code so it must be changed before leaving.
@@ -334,7 +334,7 @@ Partial Public Class Ordenfabricacion
                             Exit Sub
                         End If
                     ElseIf EstadoDetalle = 0 Then
-                        If detAjustes.Rows(i - 1)("codigo") = TextBox9.Text Then
+                        If detAjustes.Rows(i - 1)("Descripcion") = TextBox9.Text Then
                             texto = "Ya existe este codigo en el detalle...!"
                             Call Mensaje(texto, WinPopup1)
                             TextBox9.Focus()
@@ -641,14 +641,13 @@ Partial Public Class Ordenfabricacion
     Private Sub CargarLinea()
 
         ' Linea must already hold the 1-based row to load.
-        TextBox9.Text = detAjustes.Rows(Linea - 1).Item("Codigo")
-        TextBox9.Tag = detAjustes.Rows(Linea - 1).Item("CodProducto")
-        TextBox10.Text = detAjustes.Rows(Linea - 1).Item("Descripcion")
-        TxtMoneda3.TextoSQL(CDec(detAjustes.Rows(Linea - 1).Item("Cantidad")))
-        TxtMoneda4.TextoSQL(CDec(detAjustes.Rows(Linea - 1).Item("Costo")))
-        TxtMoneda18.TextoSQL(CDec(detAjustes.Rows(Linea - 1).Item("UltimoCosto")))
-        TxtMoneda19.TextoSQL(CDec(detAjustes.Rows(Linea - 1).Item("CostoPromedio")))
-        TxtMoneda6.TextoSQL(CDec(detAjustes.Rows(Linea - 1).Item("Total")))
+        TextBox5.Text = detAjustes.Rows(Linea - 1).Item("NUMCOLOR")
+        TextBox9.Text = detAjustes.Rows(Linea - 1).Item("Descripcion")
+        TxtMoneda3.Text = detAjustes.Rows(Linea - 1).Item("Actual")
+        TxtMoneda19.Text = detAjustes.Rows(Linea - 1).Item("Utilizados")
+        TextBox8.Text = detAjustes.Rows(Linea - 1).Item("Talle")
+        TextBox11.Text = detAjustes.Rows(Linea - 1).Item("Descripciontalle")
+        TxtMoneda5.Text = detAjustes.Rows(Linea - 1).Item("Cantidad")
 
         Call MakeTotales()
         TextBox9.Focus()
