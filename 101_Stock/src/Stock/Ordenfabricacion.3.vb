@@ -601,7 +601,8 @@ Partial Public Class Ordenfabricacion
             Exit Sub
         End If
         Dim utilizado As Decimal = CDec(TxtMoneda19.Text)
-        Dim actual As Decimal = CDec(TxtMoneda3.Text)
+        Dim actual As Decimal = Decimal.Zero
+        Decimal.TryParse(TxtMoneda3.Text, actual)
 
         ' This only warns. The calculation below still runs, so TxtMoneda7 can show a negative
         ' difference.
