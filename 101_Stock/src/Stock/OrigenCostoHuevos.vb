@@ -238,14 +238,16 @@ Partial Public Class OrigenCostoHuevos
                             Var = ("CODPRODUCTO = " & dtOrigenCostoHuevos.Rows(i)("CODPRODUCTO") & " AND ")
                             Exit For
                         End If
-                    Next
-                Else
-                    If Var = "" Then
-                        If Prod <> 0 Then
-                            Var = "CODPRODUCTO IN (SELECT CODHUEVODESCARTE FROM PRODUCCIONCONFIGHUEVOS WHERE CODHUEVO = " & Prod & ") AND "
-                        Else
-                            Var = "CODPRODUCTO IN (SELECT CODHUEVODESCARTE FROM PRODUCCIONCONFIGHUEVOS ) AND "
+                        If Prod = 0 AndAlso dtOrigenCostoHuevos.Rows(i)("CODTRANSFERENCIA") <> "0" Then
+                            Prod = dtOrigenCostoHuevos.Rows(i)("CODPRODUCTO")
                         End If
+                    Next
+                End If
+                If Var = "" Then
+                    If Prod <> 0 Then
+                        Var = "CODPRODUCTO IN (SELECT CODHUEVODESCARTE FROM PRODUCCIONCONFIGHUEVOS WHERE CODHUEVO = " & Prod & ") AND "
+                    Else
+                        Var = "CODPRODUCTO IN (SELECT CODHUEVODESCARTE FROM PRODUCCIONCONFIGHUEVOS ) AND "
                     End If
                 End If
                 Buscar_Tabla("AJUSTE C INNER JOIN TIPOCOMPROBANTE T ON C.CODCOMPROBANTE = T.CODCOMPROBANTE INNER JOIN SUCURSAL S ON S.CODSUCURSAL = C.CODSUCURSAL INNER JOIN AJUSTEDETALLE CD ON CD.CODAJUSTE = C.CODAJUSTE", "LTRIM(RTRIM(T.NUMTIPOCOMPRO) + ' ' + RTRIM(C.NUMAJUSTE))", "C.CODAJUSTE", "RTRIM(C.NUMAJUSTE)", _
@@ -291,13 +293,13 @@ Partial Public Class OrigenCostoHuevos
         Dim KeyAscii As Short = Asc(e.KeyChar)
         If KeyAscii = 13 Then
             If TxtMoneda1.ReadOnly = False Then
-                If FlatRadioButton3.Checked = True Then ' --> Esto solo si esta seleccionado el tipo de transaccion Costo Indirecto
-                    If Not TxtMoneda1.Text.Equals("") Then
+                If FlatRadioButton3.Checked = True Or FlatRadioButton2.Checked = True Then ' --> Esto solo si esta seleccionado el tipo de transaccion Costo Indirecto o Compra
+                    If Not TxtMoneda1.Text.Equals("") And Not TxtMoneda3.Text.Equals("") Then
                         TxtMoneda4.TextoSQL(CDec(TxtMoneda1.Text) * CDec(TxtMoneda3.Text))
                     End If
                 End If
                 If FlatRadioButton4.Checked = True Then ' --> Esto solo si esta seleccionado el tipo de transaccion Costo Directo
-                    If Not TxtMoneda1.Text.Equals("") Then
+                    If Not TxtMoneda1.Text.Equals("") And Not TxtMoneda3.Text.Equals("") Then
                         TxtMoneda4.TextoSQL(CDec(TxtMoneda1.Text) * CDec(TxtMoneda3.Text))
                     End If
                 End If
@@ -392,14 +394,16 @@ Partial Public Class OrigenCostoHuevos
                             Var = ("CODPRODUCTO = " & dtOrigenCostoHuevos.Rows(i)("CODPRODUCTO") & " AND ")
                             Exit For
                         End If
-                    Next
-                Else
-                    If Var = "" Then
-                        If Prod <> 0 Then
-                            Var = "CODPRODUCTO IN (SELECT CODHUEVODESCARTE FROM PRODUCCIONCONFIGHUEVOS WHERE CODHUEVO = " & Prod & ") AND "
-                        Else
-                            Var = "CODPRODUCTO IN (SELECT CODHUEVODESCARTE FROM PRODUCCIONCONFIGHUEVOS ) AND "
+                        If Prod = 0 AndAlso dtOrigenCostoHuevos.Rows(i)("CODTRANSFERENCIA") <> "0" Then
+                            Prod = dtOrigenCostoHuevos.Rows(i)("CODPRODUCTO")
                         End If
+                    Next
+                End If
+                If Var = "" Then
+                    If Prod <> 0 Then
+                        Var = "CODPRODUCTO IN (SELECT CODHUEVODESCARTE FROM PRODUCCIONCONFIGHUEVOS WHERE CODHUEVO = " & Prod & ") AND "
+                    Else
+                        Var = "CODPRODUCTO IN (SELECT CODHUEVODESCARTE FROM PRODUCCIONCONFIGHUEVOS ) AND "
                     End If
                 End If
                 TextBox2.Tag = funcion.Validar_Tabla("C.CODAJUSTE", "AJUSTE C INNER JOIN AJUSTEDETALLE CD ON CD.CODAJUSTE = C.CODAJUSTE", Var & _
