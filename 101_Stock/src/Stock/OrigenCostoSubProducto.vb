@@ -13,7 +13,7 @@ Partial Public Class OrigenCostoSubProducto
     Dim Linea As Integer
     ''' <summary>
     ''' Linea2 is the next line to load after saving one from a transfer, veces the number of
-    ''' transfers loaded, and lineaUltima the row count after the first transfer load.
+    ''' transfers loaded, and lineaUltima the row count before the latest transfer load.
     ''' </summary>
     Dim Linea2 As Integer = 0, veces As Integer = 0, lineaUltima As Integer
     ''' <summary>
@@ -307,7 +307,7 @@ Partial Public Class OrigenCostoSubProducto
             If TxtMoneda1.ReadOnly = False Then
 
                 If FlatRadioButton3.Checked = True Then
-                    If TxtMoneda1.Text.Equals("") = False Then
+                    If TxtMoneda1.Text.Equals("") = False AndAlso IsNumeric(TxtMoneda3.Text) Then
                         ' The subtotal is quantity times cost, for example 3 × 12.5 = 37.5. It
                         ' relies on TxtMoneda3 already holding the product cost loaded by
                         ' TextBox3_Validated.
@@ -995,6 +995,7 @@ Partial Public Class OrigenCostoSubProducto
         ' veces counts transfers loaded since the detail was last emptied, and the Finally block
         ' uses it to choose which row to start editing.
         veces = veces + 1
+        lineaUltima = dtOrigenCosto.Rows.Count
         If FlatRadioButton1.Checked = True Then
             'hay que recorrer los productos y verificar si existen en graseria sino no seguimos!!
             Try
@@ -1057,12 +1058,11 @@ Partial Public Class OrigenCostoSubProducto
                     dgDetalle.DataSource = Nothing
                 Else
                     ' The first transfer starts editing at row 1, and later ones start at the
-                    ' first row they appended. Example: a first transfer of 3 lines sets
-                    ' lineaUltima to 3, so a second transfer of 2 lines starts at Linea 4, Linea2
-                    ' 5 and grid index 3.
+                    ' first row they appended. Example: after a first transfer of 3 lines,
+                    ' lineaUltima is 3 when a second transfer of 2 lines loads, so it starts at
+                    ' Linea 4, Linea2 5 and grid index 3.
                     If veces = 1 Then
                         Linea = 1
-                        lineaUltima = dtOrigenCosto.Rows.Count
                         Linea2 = Linea + 1
                         dgDetalle.Select(0)
                         CargarLinea()
