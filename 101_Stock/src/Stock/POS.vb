@@ -404,6 +404,7 @@ Partial Public Class POS
             frm.lblMensaje.Text = "¿Está seguro de eliminar este registro?"
             frm.ShowDialog()
             res = frm.DialogResult
+            frm.Dispose()
 
             If res = Windows.Forms.DialogResult.Yes Then
                 If SentFeriados.EliminarPOS(Val(TextBox1.Tag), TextBox2.Text, TextBox3.Text, UsuCodigo, EmpCodigo) = True Then
@@ -689,6 +690,7 @@ Partial Public Class POS
             ConfigTarjetas.Label12.Text = TextBox3.Text
             ConfigTarjetas.TextBox3.Focus()
             ConfigTarjetas.ShowDialog()
+            ConfigTarjetas.Dispose()
             Me.Enabled = True
             TextBox2.Focus()
         End If
@@ -785,7 +787,7 @@ Partial Public Class POS
     Private Sub TextBox7_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox7.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
-                Me.TextBox6.Focus()
+                Me.TextBox8.Focus()
                 e.Handled = True
             Case Keys.Down
                 Me.TextBox2.Focus()
