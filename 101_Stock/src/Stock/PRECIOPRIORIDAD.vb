@@ -380,7 +380,7 @@ Partial Public Class PrecioPrioridad
             TextBox2.Focus()
 
         Catch
-
+            Mensaje("Ha ocurrido un error grave!!")
         Finally
 
         End Try
@@ -421,7 +421,7 @@ Partial Public Class PrecioPrioridad
         End If
 
         ' This is a numeric comparison, so "00" also counts as zero.
-        If TextBox4.Text = 0 Then
+        If Val(TextBox4.Text) = 0 Then
             Mensaje("Ingrese un orden mayor a Cero")
             TextBox4.Focus()
             Exit Sub
@@ -490,12 +490,13 @@ Partial Public Class PrecioPrioridad
     Sub Eliminar()
 
         ' TextBox1 holds the record key, and zero means no record is loaded.
-        If Not (TextBox1.Text = 0) Then
+        If Val(TextBox1.Text) <> 0 Then
             Dim fMensaje As New frmMensaje
             Dim resultadomsgbox As Integer
             fMensaje.lblMensaje.Text = "Esta seguro de eliminar " & vbNewLine & " la Prioridad " + TextBox3.Text + "?"
             fMensaje.ShowDialog()
             resultadomsgbox = fMensaje.DialogResult
+            fMensaje.Dispose()
             ' vbYes and DialogResult.Yes share the value 6, so the form's result can be compared
             ' directly.
             If resultadomsgbox = vbYes Then
