@@ -340,7 +340,11 @@ Partial Public Class PROCEDENCIA
 
             If cmdGrabar.Text = "&Grabar" Then
                 Dim resultado As Integer = CInt(objProcedencia.Insertar(TextBox1.Text, TextBox2.Text, UsuCodigo, EmpCodigo))
-                Mensaje("Registro guardado correctamente")
+                If resultado <> 0 Then
+                    Mensaje("Registro guardado correctamente")
+                Else
+                    Mensaje("Registro no se ha guardado")
+                End If
             End If
 
             If cmdGrabar.Text = "&Grabar Mod." And estado = 2 Then 'Modifico
@@ -350,6 +354,7 @@ Partial Public Class PROCEDENCIA
                     cmdGrabar.Text = "&Grabar"
                 Else
                     Mensaje("Registro no se ha modificado")
+                    cmdGrabar.Text = "&Grabar"
                 End If
             End If
             ' Both branches end back in browse mode with the list reloaded.
@@ -385,8 +390,8 @@ Partial Public Class PROCEDENCIA
             estado = 2
             TextBox2.Focus()
             DeshabilitarBotones()
-            ' This caption is what makes Grabar update instead of insert. Cancelar and a
-            ' successful update restore it.
+            ' This caption is what makes Grabar update instead of insert. Cancelar and any
+            ' update attempt restore it.
             cmdGrabar.Text = "&Grabar Mod."
         Catch
         Finally
@@ -422,6 +427,7 @@ Partial Public Class PROCEDENCIA
                 Mensaje("Registro no fue Eliminado")
             End If
         End If
+        messageBoxVB.Dispose()
 
     End Sub
 #End Region
