@@ -134,8 +134,9 @@ Partial Public Class PRODUCCIONHUEVOS
                 End If
             End If
         Catch ex As Exception
+            Mensaje(ex.Message, WinPopup1)
         Finally
-            ' This runs even when loading threw, because the Catch is empty, so the grid is always
+            ' This runs even when loading threw, after the error is shown, so the grid is always
             ' restyled and rebound. An empty detail clears its styles and unbinds it instead.
             MakeDataStyle()
             dgDetalle.DataSource = dtDetalle
@@ -200,11 +201,11 @@ Partial Public Class PRODUCCIONHUEVOS
                             Dim numproducto As String
                             numproducto = dtRecorrer.Rows(nX).Item("NUMPRODUCTO")
                             If numproducto.Trim = dtDetalle.Rows(nR).Item("CODIGOBARRA") Then
-                                Dim Kilo As String
-                                ' The weight is built as text with a comma separator, so KILOSNETO
-                                ' 12 and DECIMALNETO 500 give "12,500", while DECIMALNETO 5 gives
-                                ' "12,5"; reading it as 12.5 relies on a comma-decimal culture.
-                                Kilo = dtRecorrer.Rows(nX).Item("KILOSNETO") & "," & dtRecorrer.Rows(nX).Item("DECIMALNETO")
+                                Dim Kilo As Decimal
+                                ' The weight is KILOSNETO kilos plus DECIMALNETO hundredths of a kilo
+                                ' (two digits in the file), so KILOSNETO 12 and DECIMALNETO 50 give
+                                ' 12.5, while DECIMALNETO 5 (read from "05") gives 12.05.
+                                Kilo = CDec(dtRecorrer.Rows(nX).Item("KILOSNETO")) + CDec(dtRecorrer.Rows(nX).Item("DECIMALNETO")) / 100D
                                 dtDetalle.Rows(nR).Item("CANTIDAD") = Kilo
                                 Exit For
                             End If
@@ -228,6 +229,7 @@ Partial Public Class PRODUCCIONHUEVOS
                 TextBox7.Focus()
             End If
         Catch ex As Exception
+            Mensaje(ex.Message, WinPopup1)
         End Try
     End Sub
     Private Sub dgDetalle_Navigate(ByVal sender As Object, ByVal ne As System.Windows.Forms.NavigateEventArgs) Handles dgDetalle.Navigate
