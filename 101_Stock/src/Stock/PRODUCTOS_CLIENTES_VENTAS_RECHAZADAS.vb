@@ -382,6 +382,8 @@ Partial Public Class PRODUCTOS_CLIENTES_VENTAS_RECHAZADAS
                 txtdesdecliente.Tag = 0
                 lbldesdecliente.Text = ""
                 Mensaje("Cliente no existe.. Favor Verifique..")
+            Else
+                txtdesdecliente.Tag = cuantos
             End If
         Else
             txtdesdecliente.Text = ""
@@ -399,6 +401,8 @@ Partial Public Class PRODUCTOS_CLIENTES_VENTAS_RECHAZADAS
                 txthastacliente.Tag = 0
                 lblhastacliente.Text = ""
                 Mensaje("Cliente no existe.. Favor Verifique..")
+            Else
+                txthastacliente.Tag = cuantos
             End If
         Else
             txthastacliente.Text = ""
@@ -472,8 +476,8 @@ Partial Public Class PRODUCTOS_CLIENTES_VENTAS_RECHAZADAS
             End If
         End If
         ' The customer range compares the CODCLIENTE held in Tag, not the typed text. The text
-        ' only decides whether a bound applies. Tag is 0 after Limpiar, so a bound with text but
-        ' no search result filters on 0.
+        ' only decides whether a bound applies. Tag is 0 after Limpiar and is set by the search or
+        ' when the typed number is validated.
         Dim codclientedesde As Integer = txtdesdecliente.Tag
         Dim codclientehasta As Integer = txthastacliente.Tag
         'CLIENTE
