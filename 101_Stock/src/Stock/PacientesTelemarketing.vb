@@ -443,7 +443,7 @@ Partial Public Class PacientesTelemarketing
         If Val(Textbox4.Tag) = 0 Then Exit Sub
 
         For Linea = 0 To detAjustes.Rows.Count - 1
-            If funcion.Validar_Tabla("CODCLIENTE", "PACIENTETELEMARKETINGDETALLE", "CODCLIENTE", detAjustes.Rows(Linea)("NUMCEDULA") & "' --", EmpCodigo) > 0 Then
+            If funcion.Validar_Tabla("CODCLIENTE", "PACIENTETELEMARKETINGDETALLE", "CODCLIENTE", Convert.ToString(detAjustes.Rows(Linea)("NUMCEDULA")).Replace("'", "''") & "' --", EmpCodigo) > 0 Then
                 Mensaje("No se puede eliminar planilla, el tamizado " & detAjustes.Rows(Linea)("DescripcionPaciente") & " ya es paciente.", WinPopup1)
                 Exit Sub
             End If
@@ -1393,7 +1393,7 @@ Partial Public Class PacientesTelemarketing
 
         Else
             For I = 0 To detAjustes.Rows.Count - 1
-                If Me.EstadoDetalle = 2 And I <> Me.Linea Then
+                If Me.EstadoDetalle = 2 And I <> Me.Linea - 1 Then
                     If detAjustes.Rows(I)("NumCedula") = Me.TextBox10.Text Then
                         Me.TextBox10.Focus()
                         Exit Sub
