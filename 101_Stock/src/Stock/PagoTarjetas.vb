@@ -16,7 +16,7 @@ Partial Public Class PagoTarjetas
 
     ''' <summary>
     ''' Color1 and Color2 are set only here, so _Closing writes back the names captured at the last
-    ''' colour change. Configuraciones reads them with Color.FromName.
+    ''' colour change. Configuraciones reads them with AColor, which also reads a custom colour's hex name.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
@@ -70,10 +70,10 @@ Partial Public Class PagoTarjetas
                     End If
                 End If
                 If (m.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color1") Then
-                    Me.TopLeftColor.Color = Color.FromName(m.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(m.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If (m.Attributes.GetNamedItem("key").Value = Me.Name.ToString & "Color2") Then
-                    Me.BottomRightColor.Color = Color.FromName(m.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(m.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
