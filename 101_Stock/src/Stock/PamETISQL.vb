@@ -395,6 +395,7 @@ Partial Public Class PamETISQL
         SentenciaSQL = "SELECT descri FROM tdpto WHERE CODIGO LIKE('" & codigo & "')"
 
         OdbcCon.Open()
+        Try
         OdbcCom = New Odbc.OdbcCommand(SentenciaSQL, OdbcCon)
 
         OdbcDat = OdbcCom.ExecuteReader
@@ -405,7 +406,9 @@ Partial Public Class PamETISQL
         Finally
             OdbcDat.Close()
         End Try
-        OdbcCon.Close()
+        Finally
+            OdbcCon.Close()
+        End Try
 
         Return (resultado)
 
@@ -486,8 +489,8 @@ Partial Public Class PamETISQL
         lnLong = Len(lcRet)
         For lnI = 1 To lnLong
             lnAsc = Asc(Mid(lcRet, lnI, 1)) - 32
-            If Not lnAsc >= 0 And lnAsc <= 99 Then
-                lcRet = Replace(lcRet, lnI, 1, " ")
+            If Not (lnAsc >= 0 And lnAsc <= 99) Then
+                lcRet = Mid(lcRet, 1, lnI - 1) & " " & Mid(lcRet, lnI + 1)
                 lnAsc = Asc(Mid(lcRet, lnI, 1)) - 32
             End If
             lnCheckSum = lnCheckSum + (lnAsc * lnI)
@@ -616,7 +619,8 @@ Partial Public Class PamETISQL
 
         'Create a bitmap object and write it to the clipboard
         Dim bmImage As System.Drawing.Bitmap = Image.FromFile(Filename)
-        Clipboard.SetDataObject(bmImage)
+        Try
+        Clipboard.SetDataObject(bmImage, True)
 
         'Get the clipboard in a RichTextBox friendly format
         Dim myFormat As DataFormats.Format
@@ -632,6 +636,9 @@ Partial Public Class PamETISQL
             MessageBox.Show("El formato de la imágen no está soportado por el objeto.")
             Return False
         End If
+        Finally
+            bmImage.Dispose()
+        End Try
 
     End Function
 
@@ -703,6 +710,8 @@ Partial Public Class PamETISQL
                                                                         TextBox2.Text.Trim(), _
                                                                         Principal.EmpCodigo))
             End If
+
+            If tempPrecio = "" Then Exit Sub
 
             TextBox1.Text = TextBox1.Text.Trim
             TextBox2.Text = TextBox2.Text.Trim
@@ -1053,13 +1062,15 @@ Partial Public Class PamETISQL
 
         Try
             ' Convert.ToDecimal throws on a blank or non-numeric price, and so does multiplying by
-            ' a coefficient text that is not a number. Either way the catch clears the fields and
-            ' PrecioM stays 0, so the steps below still run with a zero price.
+            ' a coefficient text that is not a number. Either way the catch clears the fields,
+            ' empties tempPrecio and leaves, so no tag is built with a zero price.
             PrecioM = Convert.ToDecimal(txtPrecio.Text) * CoeficienteIVA
         Catch ex As Exception
             Mensaje("La prenda no tiene precio cargado, imposible continuar")
             Limpiar()
             TextBox2.Focus()
+            tempPrecio = ""
+            Exit Sub
         End Try
         ' Math.Round on a Decimal rounds halves to even. With a price of 45455 and a coefficient
         ' of 1.10 the result is 50000.5, which rounds to 50000, while 50001.5 rounds to 50002.
