@@ -12,7 +12,7 @@ Partial Public Class PedidoResposicion
             dtSaldo.Clear()
             dtSaldo = SentEstadistico.DsRecorrerSaldo(TextBox3.Tag, codestadisticosaldo)
             Dim i As Integer = 0
-            For i = 0 To dtStock.Rows.Count - 1
+            For i = 0 To dtSaldo.Rows.Count - 1
                 TxtMoneda57.Text = CDec(dtSaldo.Rows(i)("1"))
                 TxtMoneda56.Text = CDec(dtSaldo.Rows(i)("2"))
                 TxtMoneda55.Text = CDec(dtSaldo.Rows(i)("3"))
@@ -78,7 +78,7 @@ Partial Public Class PedidoResposicion
     End Sub
 
     Private Sub TxtMoneda16_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtMoneda16.Validated
-        If CDbl(TxtMoneda16.Text) = 0 Then
+        If TxtMoneda16.Text = "" OrElse CDbl(TxtMoneda16.Text) = 0 Then
             CheckBox5.Checked = False
         End If
 
