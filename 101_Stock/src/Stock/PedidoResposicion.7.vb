@@ -41,7 +41,7 @@ Partial Public Class PedidoResposicion
         TxtMoneda14.TextoSQL(TxtMoneda19.Text)
         TxtMoneda15.TextoSQL(TxtMoneda18.Text)
         TxtMoneda16.TextoSQL(TxtMoneda17.Text)
-        TxtMoneda61.TextoSQL(TxtMoneda61.Text)
+        TxtMoneda61.TextoSQL(TxtMoneda60.Text)
 
         TxtMoneda4.Focus()
         EstadoDetalle = 2
