@@ -127,6 +127,7 @@ Partial Public Class PedidoResposicion
         TxtMoneda12.TextoSQL(TxtMoneda12.Text)
         TxtMoneda13.TextoSQL(TxtMoneda13.Text)
         TxtMoneda14.TextoSQL(TxtMoneda14.Text)
+        TxtMoneda15.TextoSQL(TxtMoneda15.Text)
         TxtMoneda61.TextoSQL(TxtMoneda61.Text)
         TxtMoneda16.TextoSQL(TxtMoneda16.Text)
 
