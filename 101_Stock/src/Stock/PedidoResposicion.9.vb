@@ -30,7 +30,7 @@ Partial Public Class PedidoResposicion
         If Val(Me.TxtMoneda27.Text) >= Val(Me.TxtMoneda40.Text) Then
             TxtMoneda6.Text = Val(Me.TxtMoneda27.Text) - Val(Me.TxtMoneda40.Text) + Val(Me.TxtMoneda55.Text)
         Else
-            TxtMoneda6.Text = Val(Me.TxtMoneda6.Text) + Val(Me.TxtMoneda56.Text)
+            TxtMoneda6.Text = Val(Me.TxtMoneda6.Text) + Val(Me.TxtMoneda55.Text)
         End If
         If Val(Me.TxtMoneda26.Text) >= Val(Me.TxtMoneda39.Text) Then
             TxtMoneda7.Text = Val(Me.TxtMoneda26.Text) - Val(Me.TxtMoneda39.Text) + Val(Me.TxtMoneda54.Text)
@@ -75,7 +75,7 @@ Partial Public Class PedidoResposicion
         If Val(Me.TxtMoneda18.Text) >= Val(Me.TxtMoneda31.Text) Then
             TxtMoneda15.Text = Val(Me.TxtMoneda18.Text) - Val(Me.TxtMoneda31.Text) + Val(Me.TxtMoneda46.Text)
         Else
-            TxtMoneda15.Text = CStr(Val(TxtMoneda18.Text) + Val(Me.TxtMoneda46.Text))
+            TxtMoneda15.Text = CStr(Val(TxtMoneda15.Text) + Val(Me.TxtMoneda46.Text))
         End If
 
         ' This pair sits outside the numbered blocks above but is still included in the total
@@ -83,7 +83,7 @@ Partial Public Class PedidoResposicion
         If Val(Me.TxtMoneda60.Text) >= Val(Me.TxtMoneda59.Text) Then
             TxtMoneda61.Text = Val(Me.TxtMoneda60.Text) - Val(Me.TxtMoneda59.Text) + Val(Me.TxtMoneda58.Text)
         Else
-            TxtMoneda61.Text = CStr(Val(Me.TxtMoneda60.Text) + Val(Me.TxtMoneda58.Text))
+            TxtMoneda61.Text = CStr(Val(Me.TxtMoneda61.Text) + Val(Me.TxtMoneda58.Text))
         End If
         acumulado = 0
     
@@ -171,6 +171,7 @@ Partial Public Class PedidoResposicion
                     Imprimir()
                 Else
                     Mensaje("La confirmacion no se ha realizado")
+                    msg.Dispose()
                     Exit Sub
                 End If
                 Limpiar()
@@ -334,9 +335,10 @@ Partial Public Class PedidoResposicion
     Public Sub Eliminar()
         Dim msg As New frmMensaje
         msg.lblMensaje.Text = "Esta seguro de eliminar?"
-        msg.ShowDialog()
+        Dim resultado As Windows.Forms.DialogResult = msg.ShowDialog()
+        msg.Dispose()
 
-        If msg.DialogResult = Windows.Forms.DialogResult.Yes Then
+        If resultado = Windows.Forms.DialogResult.Yes Then
             ' ISNULL turns an order with no purchase into 0, so any positive CODCOMPRA blocks
             ' deletion. The tag is reduced to a whole number before it is placed in the query.
             Dim comprobar As String = funcion.ExecuteScalar("SELECT ISNULL(CODCOMPRA,0) AS CODCOMPRA FROM ESTADISTICO WHERE CODESTADISTICO = " & CLng(Val(Me.TextBox1.Tag)) & " ")
@@ -385,6 +387,7 @@ Partial Public Class PedidoResposicion
         Me.TextBox6.DataBindings.Add(New Binding("Text", DsMover, "Table.NUMPROVEEDOR"))
         Me.TextBox6.DataBindings.Add(New Binding("Tag", DsMover, "Table.CODPROVEEDOR"))
         Me.Label22.DataBindings.Add(New Binding("Text", DsMover, "Table.DESPROVEEDOR"))
+        Me.TextBox1.DataBindings.Clear()
         Me.TextBox1.DataBindings.Add(New Binding("Tag", DsMover, "Table.CODESTADISTICO"))
         Me.TextBox1.DataBindings.Add(New Binding("Text", DsMover, "Table.NUMESTADISTICO"))
         Me.TextBox7.DataBindings.Add(New Binding("Text", DsMover, "Table.FECHAPEDIDO"))
