@@ -493,7 +493,6 @@ Namespace Stock
                     dtCodigo = sentAjustes.DsRecorrerCodigoSucursalPertenece(EmpCodigo, SucCodigoPertenece)
                     txtNumSucursal.ReadOnly = True
                 End If
-                dtCodigo = sentAjustes.DsRecorrerCodigo(EmpCodigo)
                 AsignarDataBinds()
                 CargarDatos = False
             End If
