@@ -102,7 +102,7 @@ Partial Public Class PedidoTransferencia
         TxtMoneda1.DataBindings.Add(New Binding("Text", dtDescripcion, "COTIZACION1"))
         TxtMoneda2.DataBindings.Add(New Binding("Text", dtDescripcion, "COTIZACION2"))
 
-        RadioButton1.DataBindings.Add(New Binding("Checked", dtDescripcion, "ESTADOSTOCK"))
+        RadioButton1.DataBindings.Add(New Binding("Checked", dtDescripcion, "TIPOAJUSTE"))
 
         Label12.DataBindings.Add(New Binding("Text", dtDescripcion, "USUARIO"))
 
@@ -197,7 +197,8 @@ Partial Public Class PedidoTransferencia
             TxtMoneda1.TextoSQL(TxtMoneda1.Text)
             TxtMoneda2.TextoSQL(TxtMoneda2.Text)
         Catch
-
+            TxtMoneda1.Text = "0"
+            TxtMoneda2.Text = "0"
         Finally
             ' This runs even after a failure. A rate of "0" in either box means there is no rate
             ' for the voucher date, so the user is asked to enter one.
