@@ -29,6 +29,7 @@ Partial Public Class PedidoTransferencia
         ' these checks.
         If TextBox9.Text.Length = 0 Then
             Mensaje("Ingrese un Producto", WinPopup1)
+            txtFocus.Text = "nolimpia"
             TextBox9.Focus()
             Exit Sub
         End If
@@ -342,7 +343,7 @@ Partial Public Class PedidoTransferencia
         Dim Cod As Long
         Dim El As Long
         Dim i As Integer
-        Dim ExistenciaR As Integer
+        Dim ExistenciaR As Decimal
 
 
         'Averigua si el Rollo existe en otro ajuste
