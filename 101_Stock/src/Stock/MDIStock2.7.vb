@@ -171,10 +171,10 @@ Partial Public Class MDIStock2
             MsgBox("Acceso Denegado", vbCritical, "Control de Acceso")
             Exit Sub
         End If
-        SentDevVentas.ShowDialog()
         If sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", SentDevVentas.cmdAnterior, SentDevVentas.cmdPrimero, SentDevVentas.cmdSiguiente, SentDevVentas.cmdUltimo, SentDevVentas.cmdEliminar, SentDevVentas.cmdBuscar, SentDevVentas.cmdNuevo, SentDevVentas.cmdModificar, EmpCodigo) = False Then
             MsgBox("Usuario no tiene Permiso", vbInformation, "Error")
         End If
+        SentDevVentas.ShowDialog()
         SentDevVentas.Dispose()
 
     End Sub
@@ -228,10 +228,10 @@ Partial Public Class MDIStock2
             MsgBox("Acceso Denegado", vbCritical, "Control de Acceso")
             Exit Sub
         End If
-        SentDevCompra.ShowDialog()
         If sentFuncion.Otorgarpermisos_sin_reporte(ModuloCodigo, NumSistemas, UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", SentDevCompra.cmdAnterior, SentDevCompra.cmdPrimero, SentDevCompra.cmdSiguiente, SentDevCompra.cmdUltimo, SentDevCompra.cmdEliminar, SentDevCompra.cmdBuscar, SentDevCompra.cmdNuevo, SentDevCompra.cmdModificar, EmpCodigo) = False Then
             MsgBox("Usuario no tiene Permiso", vbInformation, "Error")
         End If
+        SentDevCompra.ShowDialog()
         SentDevCompra.Dispose()
 
     End Sub
