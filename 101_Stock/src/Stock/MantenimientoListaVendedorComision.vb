@@ -439,9 +439,9 @@ Partial Public Class MantenimientoListaVendedorComision
         If Tecla = 13 Then
             TextBox5.Focus()
         End If
-        ' 42 is '*'. It opens the VENDEDOR lookup unless the box is read-only.
+        ' 42 is '*'. It opens the PROVEEDOR lookup unless the box is read-only.
         If Tecla = 42 And TextBox1.ReadOnly = False Then
-            Buscar_Tabla("VENDEDOR", "DESVENDEDOR", "CODVENDEDOR", "NUMVENDEDOR", "Buscar Vendedor")
+            Buscar_Tabla("PROVEEDOR", "RTRIM(APELLIDO)+' '+RTRIM(NOMBRE)", "CODPROVEEDOR", "NUMPROVEEDOR", "Buscar Proveedor")
             If Not Campo_clave_tablas = 0 Then
                 TextBox1.Tag = Campo_clave_tablas
                 TextBox1.Text = Campo_numero_tablas
@@ -732,11 +732,11 @@ Partial Public Class MantenimientoListaVendedorComision
                             HabilitarBotonesDet()
                         Else
                             Mensaje("La comision no se modifico")
+                            ' Shown only when the modify attempt failed, and the detail fields
+                            ' are cleared afterwards.
+                            Mensaje("Lista de precio ya asignada a este proveedor")
+                            LimpiarDetPrecio()
                         End If
-                        ' Shown after the modify attempt whether it succeeded or not, and the
-                        ' detail fields are cleared afterwards.
-                        Mensaje("Lista de precio ya asignada a este proveedor")
-                        LimpiarDetPrecio()
                     Else
                         estado_generacion = 0
                         If SentMantenimientoCosto.Insertar(Val(TextBox1.Tag), Val(TextBox4.Tag), Val(TextBox5.Tag), TxtMoneda1.TxtMonedaBase, TxtMoneda4.TxtMonedaBase, Fecha1.Text, Fecha2.Text, EmpCodigo, UsuCodigo) = True Then
@@ -1167,7 +1167,7 @@ Partial Public Class MantenimientoListaVendedorComision
                     ' Walks every product returned for the supplier and inserts a rate with the
                     ' same list, percentages and dates. Products for which ExisteDetalleCosto
                     ' reports a match are skipped, so a second run does not add those again.
-                    ' Failed inserts and any exception end silently, without a message.
+                    ' Failed inserts end silently; an exception is reported with a message.
                     Dim dr As SqlClient.SqlDataReader = SentMantenimientoCosto.ObtenerProductos(Val(TextBox1.Tag), EmpCodigo)
                     Try
                         While dr.Read
@@ -1189,7 +1189,8 @@ Partial Public Class MantenimientoListaVendedorComision
                         NuevoPrecio()
                         HabilitarBotones()
                     Catch ex As Exception
-
+                        Mensaje("Ha ocurrido un error: " & ex.Message)
+                        CargarGrilla()
                     Finally
                         dr.Close()
                     End Try
