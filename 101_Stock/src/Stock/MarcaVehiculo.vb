@@ -296,6 +296,7 @@ Partial Public Class MarcaVehiculo
                     Mensaje("Registro no fue Eliminado")
                 End If
             End If
+            X.Dispose()
         End If
         cmdNuevo.Focus()
     End Sub
