@@ -629,11 +629,13 @@ Partial Public Class MesaDetalle
                         ModuloCodigo = "ELIMINAR DETALLE MESA"
                         If sentFuncion.Entrar_OpciondeMenu(f.TextBox1.Tag, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
                             MsgBox("Acceso Denegado... Usted no puede eliminar esta linea Verifique con el Administrador !!!", MsgBoxStyle.Critical, "Control de Acceso")
+                            f.Dispose()
                             Exit Sub
                         Else
                             Call EliminarDetalle()
                         End If
                     End If
+                    f.Dispose()
                 End If
             End If
         Catch ex As Exception
@@ -983,10 +985,9 @@ Partial Public Class MesaDetalle
                 End If
             Next j
 
-            ' After the inner loop, ent and NoEntero hold the flags of the last line in the table,
-            ' not of line i. Which branch runs therefore depends on that last line. guard and
-            ' NoAsterisco always describe the product being entered.
-            If ent = 1 Then
+            ' The branch depends on which kinds of main the table holds, whole ones first. guard
+            ' and NoAsterisco always describe the product being entered.
+            If Cant_Entero > 0 Then
 
                 ' A whole-portion side may not exceed the quantity of whole-portion mains. If it
                 ' does, the quantity is cleared and focus goes back to it.
@@ -1009,18 +1010,18 @@ Partial Public Class MesaDetalle
                         Next j
                         If Guard_Asterisco = 1 And Cant_NoEntero <= cantidadPedido Then
                             Mensaje("Esta guardicion no corresponde al platos Entero ingresado ", WinPopup1)
-                            TxtMoneda9.Text = ""
-                            TxtMoneda9.Focus()
+                            TxtMoneda3.Text = ""
+                            TxtMoneda3.Focus()
                             Exit Sub
                         ElseIf Guard_Asterisco = 0 Then
                             Mensaje("Esta guardicion no corresponde al platos Entero ingresado ", WinPopup1)
-                            TxtMoneda9.Text = ""
-                            TxtMoneda9.Focus()
+                            TxtMoneda3.Text = ""
+                            TxtMoneda3.Focus()
                             Exit Sub
                         End If
                     End If
                 End If
-            ElseIf NoEntero = 1 Then
+            ElseIf Cant_NoEntero > 0 Then
 
                 If Cant_NoEntero < cantidadPedido And NoAsterisco = 1 Then
                     Mensaje("Esta guardicion supera la cantidad de platos ingresados ", WinPopup1)
@@ -1042,24 +1043,24 @@ Partial Public Class MesaDetalle
                         Next j
                         If Guard_Asterisco = 1 And Cant_Entero <= cantidadPedido Then
                             Mensaje("Esta guardicion no corresponde al platos media porcion ingresado ", WinPopup1)
-                            TxtMoneda9.Text = ""
-                            TxtMoneda9.Focus()
+                            TxtMoneda3.Text = ""
+                            TxtMoneda3.Focus()
                             Exit Sub
                         ElseIf Guard_Asterisco = 0 Then
                             Mensaje("Esta guardicion no corresponde al platos media porcion ingresado ", WinPopup1)
-                            TxtMoneda9.Text = ""
-                            TxtMoneda9.Focus()
+                            TxtMoneda3.Text = ""
+                            TxtMoneda3.Focus()
                             Exit Sub
                         End If
                     End If
                 End If
 
-            ElseIf ent = 0 And NoEntero = 0 Then
-                ' When the last line is neither kind of main, any side dish is refused.
+            ElseIf Cant_Entero = 0 And Cant_NoEntero = 0 Then
+                ' When the table holds neither kind of main, any side dish is refused.
                 If guard = 1 Or NoAsterisco = 1 Then
                     Mensaje("Debe ingresar un plato de fondo antes de la guadicion Verifique ", WinPopup1)
-                    TxtMoneda9.Text = ""
-                    TxtMoneda9.Focus()
+                    TxtMoneda3.Text = ""
+                    TxtMoneda3.Focus()
                     Exit Sub
                 End If
             End If
@@ -1092,6 +1093,7 @@ Partial Public Class MesaDetalle
                 If MsgBox("Para ingresar un Descuento necesita autorización del Administrador", MsgBoxStyle.OkCancel + MsgBoxStyle.Information, "Detalle de Mesa") = MsgBoxResult.Ok Then
                     Dim f As New AccesoAdministrador
                     f.ShowDialog()
+                    f.Dispose()
                     If f.NivelDevuelto = 1 Then
                         Mensaje("Descuento concedido", WinPopup1)
                     Else
@@ -1112,6 +1114,7 @@ Partial Public Class MesaDetalle
                 If preciomoneda < Me.precioventalista Then
                     MsgBox("El precio ingresado no puede ser menor al precio de lista", MsgBoxStyle.Information, "Detalle de Mesa")
                     TxtMoneda4.TextoSQL(Me.precioventalista)
+                    preciomoneda = Me.precioventalista
                     TxtMoneda4.Focus()
                 End If
             End If
@@ -1157,7 +1160,8 @@ Partial Public Class MesaDetalle
                 ' for lines added afterwards.
                 ClienteExento = dt.Rows(i).Item("CLIENTEEXENTO")
                 Call DecimalProducto()
-                Call CotizacionMonedaProducto()
+                ' Saved costs are already in the sale currency, so they are replayed at a rate of 1.
+                TxtMoneda15.TextoSQL(1)
                 TxtMoneda19.TextoSQL(CDec(dt.Rows(i).Item("IVA")))
                 TxtMoneda20.TextoSQL(CDec(dt.Rows(i).Item("COHEFICIENTE")))
                 cantidad = dt.Rows(i).Item("CANTIDAD")
