@@ -30,6 +30,7 @@ Partial Public Class MesaDetalleRapida
     Private estado As Boolean
     Private UsuarioVenta As Long
     Private comandaNumero As String
+    Private filaPendiente As DataRow
 
     '---------------Para la balanza------------------------
     Const MODELOBAL = 3
@@ -472,6 +473,7 @@ Partial Public Class MesaDetalleRapida
         End If
     End Sub
     Private Sub TextBox9_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox9.Validated
+        filaPendiente = Nothing
         If Principal.MODIFICAPRECIO = 0 Then
             Me.TxtMoneda4.ReadOnly = True
         Else
@@ -733,6 +735,7 @@ Partial Public Class MesaDetalleRapida
         dr("Lin") = nroLinea
 
         dtDetalle.Rows.Add(dr)
+        filaPendiente = dr
         dtDetalle.Rows(nroLinea - 1)("CodProducto") = TextBox9.Tag
         dtDetalle.Rows(nroLinea - 1)("CodigoBarra") = TextBox9.Text
         dtDetalle.Rows(nroLinea - 1)("Desproducto") = TextBox10.Text
@@ -777,7 +780,17 @@ Partial Public Class MesaDetalleRapida
         TxtMoneda3.Text = ""
         TxtMoneda4.Text = ""
         TxtMoneda6.Text = ""
+        filaPendiente = Nothing
 
+    End Sub
+    ' The line added when the quantity was validated is added again with the price or discount
+    ' entered afterwards, as it was first added: costs already converted, amount box empty.
+    Private Sub ActualizarFilaPendiente()
+        If filaPendiente Is Nothing OrElse filaPendiente.RowState = DataRowState.Detached Then Exit Sub
+        dtDetalle.Rows.Remove(filaPendiente)
+        TxtMoneda15.TextoSQL(1)
+        TxtMoneda6.Text = ""
+        MakeDataSet(0, 0, False)
     End Sub
     Private Sub Imprimir()
     End Sub
@@ -946,12 +959,14 @@ Partial Public Class MesaDetalleRapida
                     If MsgBox("Para ingresar un Descuento necesita autorización del Administrador", MsgBoxStyle.OkCancel Or MsgBoxStyle.Information, "Detalle de Mesa") = MsgBoxResult.Ok Then
                         Dim accesoAdmin As New AccesoAdministrador
                         accesoAdmin.ShowDialog()
+                        accesoAdmin.Dispose()
                         If Not (accesoAdmin.NivelDevuelto = 1) Then
                             Mensaje("Descuento cancelado", Me.WinPopup1)
                             LimpiarDetalle()
                             TextBox9.Focus()
                         Else
                             Mensaje("Descuento concedido", Me.WinPopup1)
+                            ActualizarFilaPendiente()
                         End If
                     Else
                         Mensaje("Descuento cancelado", WinPopup1)
@@ -971,6 +986,7 @@ Partial Public Class MesaDetalleRapida
                     End If
 
                 End If
+                ActualizarFilaPendiente()
 
             End If
 
@@ -1002,6 +1018,7 @@ Partial Public Class MesaDetalleRapida
         dm.setTotalConsumo(Me.sentmesa.getTotalConsumo(dm.Presupuesto))
         md.setDetalleMesa(dm)
         md.ShowDialog()
+        md.Dispose()
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
