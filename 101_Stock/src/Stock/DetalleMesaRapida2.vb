@@ -30,6 +30,7 @@ Partial Public Class DetalleMesaRapida2
 
     Private UsuarioVenta As Long
     Private comandaNumero As String
+    Private filaPendiente As DataRow
 
     Private Const MODELOBAL As Integer = 3
     Private Const MODOBAL As Integer = 0
@@ -125,6 +126,16 @@ Partial Public Class DetalleMesaRapida2
         TxtMoneda3.Text = "" 'Cantidad
         TxtMoneda4.Text = "" 'Precio Venta Bruto
         TxtMoneda6.Text = "" 'Total
+        filaPendiente = Nothing
+    End Sub
+    ' The line added when the quantity was validated is added again with the price or discount
+    ' entered afterwards, as it was first added: costs already converted, amount box empty.
+    Private Sub ActualizarFilaPendiente()
+        If filaPendiente Is Nothing OrElse filaPendiente.RowState = DataRowState.Detached Then Exit Sub
+        dtDetalle.Rows.Remove(filaPendiente)
+        TxtMoneda15.TextoSQL(1)
+        TxtMoneda6.Text = ""
+        MakeDataSet()
     End Sub
     Public Sub Limpiar()
         LimpiarDetalle()
@@ -477,6 +488,7 @@ Partial Public Class DetalleMesaRapida2
         If KeyAscii = 0 Then e.Handled = True
     End Sub
     Private Sub TextBox9_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox9.Validated
+        filaPendiente = Nothing
         If MODIFICAPRECIO = 0 Then
             TxtMoneda4.ReadOnly = True
         Else
@@ -743,9 +755,11 @@ Partial Public Class DetalleMesaRapida2
             If MsgBox("Para ingresar un Descuento necesita autorización del Administrador", MsgBoxStyle.OkCancel + MsgBoxStyle.Information, "Detalle de Mesa") = MsgBoxResult.Ok Then
                 Dim formAcesoAdministrador As New AccesoAdministrador
                 formAcesoAdministrador.ShowDialog()
+                formAcesoAdministrador.Dispose()
                 If formAcesoAdministrador.NivelDevuelto = 1 Then
                     msgPopupPrimero = "Descuento concedido"
                     Mensaje(msgPopupPrimero, WinPopup1)
+                    ActualizarFilaPendiente()
                     Exit Sub
                 Else
                     msgPopupPrimero = "Descuento cancelado"
@@ -771,6 +785,7 @@ Partial Public Class DetalleMesaRapida2
                 Exit Sub
             End If
         End If
+        ActualizarFilaPendiente()
     End Sub
     'mostrar detalle del consumo de la mesa seleccionada
     Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button3.Click
@@ -791,6 +806,7 @@ Partial Public Class DetalleMesaRapida2
         dm.setTotalConsumo(sentmesa.getTotalConsumo(dm.Presupuesto))
         dialogo.setDetalleMesa(dm)
         dialogo.ShowDialog()
+        dialogo.Dispose()
         cargarMesas()
     End Sub
 
@@ -870,6 +886,7 @@ Partial Public Class DetalleMesaRapida2
 
         ldr("Lin") = varNuevaLinea
         dtDetalle.Rows.Add(ldr)
+        filaPendiente = ldr
 
         dtDetalle.Rows(varNuevaLinea - 1)("CodProducto") = TextBox9.Tag
         dtDetalle.Rows(varNuevaLinea - 1)("CodigoBarra") = TextBox9.Text
