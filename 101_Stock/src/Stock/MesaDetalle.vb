@@ -1315,10 +1315,8 @@ Partial Public Class MesaDetalle
         Dim Iva As Decimal
         Dim Importe As Decimal
         Dim PorcIva As Decimal
-        Dim CoefIva As Decimal
         Dim PorcDesc As Decimal
         Dim CoefDesc As Decimal
-        Dim PorcentajeIVA As Decimal
         Dim PorcentajeDesc As Decimal
         Dim codIVA As String
         Dim codDescuento As Decimal
@@ -1329,26 +1327,14 @@ Partial Public Class MesaDetalle
         cantidad = TxtMoneda3.Text
         precio = TxtMoneda4.Text
         PorcIva = TxtMoneda19.Text
-        CoefIva = TxtMoneda22.Text
         CoefDesc = TxtMoneda20.Text
-        PorcentajeIVA = TxtMoneda23.Text
         PorcentajeDesc = 0
         ' For a taxed line, Iva first holds the divisor that strips tax from the price, and PorIva
-        ' holds the percentage. With CALCIVA = 1 they come from TxtMoneda23 and TxtMoneda22;
-        ' otherwise from TxtMoneda20 and TxtMoneda19. Exempt clients get 0 for both.
+        ' holds the percentage. They come from the product values in TxtMoneda20 and TxtMoneda19,
+        ' whatever CALCIVA is. Exempt clients get 0 for both.
         If ClienteExento <> 1 Then
-            If CALCIVA = 1 Then
-                If TxtMoneda6.Text = "0" Then
-                    Iva = CoefDesc
-                    PorIva = PorcIva
-                Else
-                    Iva = PorcentajeIVA
-                    PorIva = CoefIva
-                End If
-            Else
-                Iva = CoefDesc
-                PorIva = PorcIva
-            End If
+            Iva = CoefDesc
+            PorIva = PorcIva
         Else
             Iva = 0
             PorIva = 0
