@@ -936,7 +936,7 @@ Partial Public Class ModPrecioVentaNuevo
     End Sub
 
     Private Sub Fecha2_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Fecha2.Validated
-        If CDate(Fecha2.FechaCadena) < CDate(Fecha1.FechaCadena) Then
+        If Fecha1.FechaCadena <> "" AndAlso Fecha2.FechaCadena <> "" AndAlso CDate(Fecha2.FechaCadena) < CDate(Fecha1.FechaCadena) Then
             Mensaje("La Fecha Hasta debe ser mayor")
             Fecha1.Focus()
         End If
