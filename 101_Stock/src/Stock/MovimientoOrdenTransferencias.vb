@@ -90,12 +90,12 @@ Partial Public Class MovimientoOrdenTransferencias
                 If a.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor1" Then
                     ' The colour is rebuilt from the name stored at close, which is the same
                     ' Color.Name text ColorChanged records.
-                    Me.TopLeftColor.Color = System.Drawing.Color.FromName(a.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.TopLeftColor.Color = Global.Funcion.Funcion.AColor(a.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
             If a.Name = "add" Then
                 If a.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor2" Then
-                    Me.BottomRightColor.Color = System.Drawing.Color.FromName(a.Attributes.GetNamedItem("value").Value.ToString)
+                    Me.BottomRightColor.Color = Global.Funcion.Funcion.AColor(a.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -589,9 +589,7 @@ Partial Public Class MovimientoOrdenTransferencias
         If CheckBox3.Checked = False Then
             condiciones = Me.sentFuncion.armar_condiciones_informe(condiciones, "S.NUMSUCURSAL", TextBox1, TextBox2, 10, 0)
             condiciones = Me.sentFuncion.armar_condiciones_informe(condiciones, "P.CODIGOBARRA", TextBox7, TextBox8, 15, 0)
-            ' The withdrawal branch range is taken from the description labels beside the boxes,
-            ' not from the text boxes.
-            condiciones = Me.sentFuncion.armar_condiciones_informe(condiciones, "SR.NUMSUCURSAL", Label22, Label34, 10, 1)
+            condiciones = Me.sentFuncion.armar_condiciones_informe(condiciones, "SR.NUMSUCURSAL", TextBox9, TextBox10, 10, 0)
             condiciones = Me.sentFuncion.armar_condiciones_informe(condiciones, "T.FECHA", TextBox15, TextBox16, 10, 1)
         End If
     End Sub
@@ -786,14 +784,12 @@ Partial Public Class MovimientoOrdenTransferencias
     End Sub
     '---------------------------------------------------------------------------------------------------------------------------------------------
     Private Sub TextBoX9_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox9.Validated
-        ' The withdrawal branch ends pass DESSUCURSAL and CODSUCURSAL in the reverse positions
-        ' from the other branch range.
-        Call Mensaje(Me.sentFuncion.descripcion_rango(TextBox9, Label22, "DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", EmpCodigo))
+        Call Mensaje(Me.sentFuncion.descripcion_rango(TextBox9, Label22, "NUMSUCURSAL", "SUCURSAL", "DESSUCURSAL", EmpCodigo))
         Call Mensaje(Me.sentFuncion.validacion_rango_informe(TextBox9, TextBox10))
     End Sub
     '---------------------------------------------------------------------------------------------------------------------------------------------
     Private Sub TextBoX10_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox10.Validated
-        Call Mensaje(Me.sentFuncion.descripcion_rango(TextBox10, Label34, "DESSUCURSAL", "SUCURSAL", "CODSUCURSAL", EmpCodigo))
+        Call Mensaje(Me.sentFuncion.descripcion_rango(TextBox10, Label34, "NUMSUCURSAL", "SUCURSAL", "DESSUCURSAL", EmpCodigo))
         Call Mensaje(Me.sentFuncion.validacion_rango_informe(TextBox9, TextBox10))
     End Sub
     '----------------------------------------------------------------------------------------------------------------------------------------
