@@ -40,7 +40,7 @@ Partial Public Class MovimientoTransferenciasCheck
 
     ''' <summary>
     ''' Colours are kept by name so they can be written to the settings file and read back with
-    ''' Color.FromName.
+    ''' Funcion.AColor.
     ''' </summary>
     Private Sub ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopLeftColor.ColorChanged, BottomRightColor.ColorChanged
         Me.Refresh()
@@ -100,10 +100,10 @@ Partial Public Class MovimientoTransferenciasCheck
                     End If
                 End If
                 If mNode.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor1" Then
-                    TopLeftColor.Color = Color.FromName(mNode.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(mNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If mNode.Attributes.GetNamedItem("key").Value = "ControlCargaTransferenciaColor2" Then
-                    BottomRightColor.Color = Color.FromName(mNode.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(mNode.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
@@ -853,8 +853,15 @@ Partial Public Class MovimientoTransferenciasCheck
     End Sub
 
     Private Sub cmdLimpiar1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLimpiar1.Click
-        ComboBox1.SelectedIndex = -1
-        ComboBox1.Focus()
+        If ComboBox2.Text.Trim.Length = 0 Then
+            ComboBox1.SelectedIndex = -1
+            ComboBox1.Focus()
+        Else
+            Mensaje("Debe eliminar primero el Criterio 2")
+            If ComboBox2.Enabled = True Then
+                ComboBox2.Focus()
+            End If
+        End If
     End Sub
 
     ''' <summary>
