@@ -862,9 +862,14 @@ Partial Public Class MovimientoOrdenTransferencias
     End Sub
     '--------------------------------------------------------------------------------------------------------------------------------------------------------
     Private Sub cmdLimpiar1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLimpiar1.Click
-        ' Clearing Orden 1 does not clear Orden 2 or Orden 3.
-        ComboBox1.SelectedIndex = -1
-        ComboBox1.Focus()
+        ' Orden 1 can only be cleared while Orden 2 is empty, as Orden 2 only while Orden 3 is.
+        If ComboBox2.Text.Trim.Length = 0 Then
+            ComboBox1.SelectedIndex = -1
+            ComboBox1.Focus()
+        Else
+            Call Mensaje("Debe eliminar primero el Criterio 2")
+            If ComboBox2.Enabled Then ComboBox2.Focus()
+        End If
     End Sub
     '--------------------------------------------------------------------------------------------------------------------------------------------------------
     Private Sub cmdLimpiar2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLimpiar2.Click
