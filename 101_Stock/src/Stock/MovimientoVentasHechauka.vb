@@ -654,6 +654,11 @@ Partial Public Class MovimientoVentasHechauka
         End If
     End Sub
     Private Sub TextBox4_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox4.Validated
+        If TextBox4.Text.Trim.Length = 0 Then
+            TextBox4.Tag = 0
+            Label3.Text = ""
+            Exit Sub
+        End If
         TextBox4.Tag = sentFuncion.Validar_Tabla("CODSUCURSAL", "SUCURSAL", "NUMSUCURSAL", TextBox4.Text, EmpCodigo, True)
         If TextBox4.Tag = 0 Then
             Mensaje("Sucursal no esta definida")
