@@ -537,9 +537,8 @@ Partial Public Class RangoMovimientoVentas
 
             MonedaCotizacion()
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         Finally
-            ' The empty Catch means a lookup error only shows up as this missing-currency message.
             If TextBox1.Text = "" Then
                 Mensaje("No existe una moneda predeterminada, por favor ingrese una")
             End If
