@@ -29,7 +29,7 @@ Partial Public Class MovimientosReferencia
         ' The repaint reads the pickers directly; Color1 and Color2 only hold the names that the
         ' closing handler writes back.
         Me.Refresh()
-        ' Color1 and Color2 are set only here, and Linea_Closing saves them as they stand.
+        ' Color1 and Color2 are set here and at the end of Configuraciones, and Linea_Closing saves them as they stand.
         Color1 = TopLeftColor.Color.Name.ToString
         Color2 = BottomRightColor.Color.Name.ToString
     End Sub
@@ -83,13 +83,15 @@ Partial Public Class MovimientosReferencia
                     End If
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "MovimientoComprasColor1" Then
-                    TopLeftColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    TopLeftColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
                 If nodo.Attributes.GetNamedItem("key").Value = "MovimientoComprasColor2" Then
-                    BottomRightColor.Color = Color.FromName(nodo.Attributes.GetNamedItem("value").Value.ToString)
+                    BottomRightColor.Color = Global.Funcion.Funcion.AColor(nodo.Attributes.GetNamedItem("value").Value.ToString)
                 End If
             End If
         Next
+        Color1 = TopLeftColor.Color.Name.ToString
+        Color2 = BottomRightColor.Color.Name.ToString
     End Sub
     ''' <summary>
     ''' Saves window state and colours to the same file on close. Only keys already present are
