@@ -107,7 +107,7 @@ Partial Public Class Devolucion
 
                 'VALIDACION NUEVA 
 
-                Dim j As Integer, numdevuelta As Long
+                Dim j As Integer, numdevuelta As Decimal
                 canventa = 0
                 prebruventa = 0
                 prenetventa = 0
