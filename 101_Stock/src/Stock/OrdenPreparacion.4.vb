@@ -74,9 +74,9 @@ Partial Public Class OrdenPreparacion
                     ModuloCodigo = "ModificarCargaOrdenPreparacion"
                     ' The authorising user's code is read from the dialog's TextBox1.Tag, whether
                     ' or not the dialog reported success.
-                    UsuCodigo = dt.TextBox1.Tag
+                    Dim usuAutorizado As Object = dt.TextBox1.Tag
                     dt.Dispose()
-                    If sentFuncion.Entrar_OpciondeMenu(UsuCodigo, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
+                    If sentFuncion.Entrar_OpciondeMenu(usuAutorizado, ModuloCodigo, EmpCodigo, NumSistemas) = 0 Then
                         MsgBox("Acceso Denegado... Usted no puede MODIFICAR LA CARGA comuniquese con el administrador!!!", MsgBoxStyle.Critical, "Control de Acceso")
                         Mensaje("Este comprobante ya fue preparado")
                         Me.cmdGrabar.Enabled = False
@@ -84,6 +84,7 @@ Partial Public Class OrdenPreparacion
                         msg.Dispose()
                         Return
                     End If
+                    UsuCodigo = usuAutorizado
                     DeshabilitarBotones()
                     TxtMoneda13.Enabled = True
                     TxtMoneda13.ReadOnly = False
