@@ -224,7 +224,7 @@ Partial Public Class OrdenPreparacionJefe
             If Not TextBox3.Tag = 0 Then
                 'Debe acceder al tipo comprobante con NUMTIPOCOMRPO que es su comprobante para  poder realizar la orden de preparación.
                 Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", TextBox3.Text, EmpCodigo, True)
-                If TextBox3.Text = "" Then
+                If Label20.Text = "" Then
                     Mensaje("Este comprobante no tiene un rango de numero asignado")
                     TextBox3.Tag = 0
                     TextBox3.Text = ""
@@ -282,7 +282,7 @@ Partial Public Class OrdenPreparacionJefe
             If ordenAnterior <> "" Then
                 Dim Datos As String = "Este comprobante cuenta con la orden N°: " & ordenAnterior & ",asociada y esta pendiente. Verifique!!!"
                 System.Windows.Forms.MessageBox.Show(Datos)
-                Mensaje("La orden N°:, & ORDENANTERIOR & ,asociada de este comprobante,aun no se preparo!!!")
+                Mensaje("La orden N°: " & ordenAnterior & ",asociada de este comprobante,aun no se preparo!!!")
                 TextBox4.Text = ""
                 TextBox4.Focus()
                 Exit Sub
@@ -308,7 +308,7 @@ Partial Public Class OrdenPreparacionJefe
             AsignarDataBindsBuscar(CLng(compro2))
             If detPreparar.Rows.Count > 0 Then
                 For i As Integer = 0 To detPreparar.Rows.Count - 1
-                    detPreparar.Rows(i).Item("DEPOSITO") = TextBox32.Text
+                    detPreparar.Rows(i).Item("DEPOSITO") = IpMaquina
                 Next
             End If
             DeshabilitarBotones()
@@ -329,7 +329,7 @@ Partial Public Class OrdenPreparacionJefe
             AsignarDataBindsBuscar(CLng(compro2))
             If detPreparar.Rows.Count > 0 Then
                 For i As Integer = 0 To detPreparar.Rows.Count - 1
-                    detPreparar.Rows(i).Item("DEPOSITO") = TextBox32.Text
+                    detPreparar.Rows(i).Item("DEPOSITO") = IpMaquina
                 Next
             End If
             TextBox32.Text = IpMaquina
@@ -347,7 +347,7 @@ Partial Public Class OrdenPreparacionJefe
             AsignarDataBindsBuscar(CLng(compro2))
             If detPreparar.Rows.Count > 0 Then
                 For i As Integer = 0 To detPreparar.Rows.Count - 1
-                    detPreparar.Rows(i).Item("DEPOSITO") = TextBox32.Text
+                    detPreparar.Rows(i).Item("DEPOSITO") = IpMaquina
                 Next
             End If
             TextBox32.Text = IpMaquina
@@ -438,7 +438,7 @@ Partial Public Class OrdenPreparacionJefe
         AsignarDataBindsBuscar(CLng(compro2))
         If detPreparar.Rows.Count > 0 Then
             For i As Integer = 0 To detPreparar.Rows.Count - 1
-                detPreparar.Rows(i).Item("DEPOSITO") = TextBox32.Text
+                detPreparar.Rows(i).Item("DEPOSITO") = IpMaquina
             Next
         End If
         TextBox32.Text = IpMaquina
@@ -456,7 +456,7 @@ Partial Public Class OrdenPreparacionJefe
         AsignarDataBindsBuscar(CLng(compro2))
         If detPreparar.Rows.Count > 0 Then
             For i As Integer = 0 To detPreparar.Rows.Count - 1
-                detPreparar.Rows(i).Item("DEPOSITO") = TextBox32.Text
+                detPreparar.Rows(i).Item("DEPOSITO") = IpMaquina
             Next
         End If
         TextBox32.Text = IpMaquina
