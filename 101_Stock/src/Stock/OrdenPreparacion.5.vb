@@ -502,7 +502,7 @@ Partial Public Class OrdenPreparacion
         If Me.TextBox3.Text.Length > 0 Then
             If Not Me.TextBox3.Tag = 0 Then
                 Me.Label20.Text = sentFuncion.Descripcion_Tabla("DESCOMPROBANTE", "TIPOCOMPROBANTE", "NUMTIPOCOMPRO", Me.TextBox3.Text, EmpCodigo, True)
-                If Me.TextBox3.Text = "" Then
+                If Me.Label20.Text = "" Then
                     Mensaje("Este comprobante no tiene un rango de numero asignado")
                     Me.TextBox3.Tag = 0
                     Me.TextBox3.Text = ""
