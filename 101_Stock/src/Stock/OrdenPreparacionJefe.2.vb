@@ -84,8 +84,8 @@ Partial Public Class OrdenPreparacionJefe
 
             detPreparar.Rows(nroFila - 1).Item("PendientePreparar") = TxtMoneda12.Text
 
-            detPreparar.Rows(nroFila - 1).Item("CantidadEntregada") = TxtMoneda2.Text
-            detPreparar.Rows(nroFila - 1).Item("PendienteEntregar") = TxtMoneda4.Text
+            detPreparar.Rows(nroFila - 1).Item("CantidadEntregada") = TxtMoneda4.Text
+            detPreparar.Rows(nroFila - 1).Item("PendienteEntregar") = TxtMoneda2.Text
             detPreparar.Rows(nroFila - 1).Item("Deposito") = TextBox32.Text
             ' This total is taken from TextBox1 and the new row's product key. CargarLinea takes
             ' it from TextBox4.Tag instead.
