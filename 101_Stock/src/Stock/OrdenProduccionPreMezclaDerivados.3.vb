@@ -146,7 +146,7 @@ Partial Public Class OrdenProduccionPreMezclaDerivados
 
                     ' With no stock in the order's branch, the whole scaled quantity is drawn from
                     ' the branches DsMateriaPrimaSucursal returns, in the order returned.
-                    If stock = 0 Then
+                    If stock <= 0 Then
                         diferencia = cantidad
                         dtSuc.Rows.Clear()
                         dtSuc = sentOrdenProduccion.DsMateriaPrimaSucursal(Val(TextBox11.Tag), Val(TextBox2.Tag))
