@@ -202,7 +202,7 @@ Partial Public Class OrdenProduccionfabrica
                     ' With no stock in the order's branch, the whole quantity is spread over the
                     ' branches returned for the material, in that order. Whatever they cannot
                     ' cover goes on a row with branch 0 and no branch name.
-                    If stock = 0 Then
+                    If stock <= 0 Then
                         diferencia = cantidad
                         dtMateriaPrimaS.Rows.Clear()
                         dtMateriaPrimaS = sentOrdenProduccion.DsMateriaPrimaSucursal(Val(TextBox11.Tag), Val(TextBox2.Tag))
