@@ -52,8 +52,8 @@ Partial Public Class OrdenTransferencia
             Me.TextBox15.DataBindings.Add(New Binding("Tag", ds5, "Table.MONEDA1"))
             Me.TextBox16.DataBindings.Add(New Binding("Tag", ds5, "Table.MONEDA2"))
 
-        Catch
-
+        Catch ex As Exception
+            Mensaje(ex.Message)
         Finally
 
             If (TxtMoneda1.Text.Length = 0) Or (TxtMoneda2.Text.Length = 0) Then
@@ -66,6 +66,7 @@ Partial Public Class OrdenTransferencia
         Dim ds5 As New DataSet
         ds5 = sentFuncion.Moneda_Cotizacion(Principal.EmpCodigo, TextBox10.Tag, TextBox5.Text)
         TxtMoneda15.DataBindings.Clear()
+        TxtMoneda15.Text = ""
         TxtMoneda15.DataBindings.Add(New Binding("Text", ds5, "Table.Cotizacion1Venta"))
         TxtMoneda15.DataBindings.Clear()
         TxtMoneda15.TextoSQL(TxtMoneda15.Text)
@@ -239,6 +240,10 @@ Partial Public Class OrdenTransferencia
                 costo1 = CType(TxtMoneda18.Text, Decimal)
                 If (Me.TextBox10.Tag <> TextBox6.Tag) Then
                     Dim precio3, precio4 As Decimal
+                    If TxtMoneda15.Text.Length = 0 OrElse TxtMoneda1.Text.Length = 0 OrElse CType(TxtMoneda1.Text, Decimal) = 0 Then
+                        Mensaje("No existe una cotización cargada para la fecha " & TextBox5.Text & " , por favor ingrese una")
+                        Exit Sub
+                    End If
                     precio3 = CType(TxtMoneda15.Text, Decimal)
                     precio4 = CType(TxtMoneda1.Text, Decimal)
                     costo1 = costo1 * precio3 / precio4
