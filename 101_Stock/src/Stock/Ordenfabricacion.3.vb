@@ -49,14 +49,14 @@ Partial Public Class Ordenfabricacion
                 'devolución de cliente ya que un Ítem (Producto y Lote) pueden estar en
                 'diferente depósito y puedo tener dos registros del mismo producto y lote
                 'pero en diferente depósito.
-                If detAjustes.Rows(CInt(i - 1))("codigo") = TextBox9.Text Then
+                If detAjustes.Rows(CInt(i - 1))("Descripcion") = TextBox9.Text Then
                     Mensaje("Ya existe este codigo en el detalle", WinPopup1)
                     TextBox9.Focus()
                     Exit Sub
                 End If
             Else
                 If EstadoDetalle = 0 Then
-                    If detAjustes.Rows(CInt(i - 1))("codigo") = TextBox9.Text Then
+                    If detAjustes.Rows(CInt(i - 1))("Descripcion") = TextBox9.Text Then
                         Mensaje("Ya existe este codigo en el detalle", WinPopup1)
                         TextBox9.Focus()
                         Exit Sub
