@@ -108,6 +108,7 @@ Partial Public Class Ordenfabricacion
         TextBox10.Text = ""
         TextBox3.Text = ""
         TextBox1.Text = ""
+        TextBox1.Tag = 0
         TextBox4.Text = ""
         TextBox5.Text = ""
         TextBox8.Text = ""
@@ -308,7 +309,7 @@ Partial Public Class Ordenfabricacion
                 Mensaje("Grabado correctamente", WinPopup1)
             End If
         ElseIf cmdGrabar.Text = "&Grabar Mod." Then
-            k = sentOrdenFabricacion.Modificar(TextBox1.Tag, Fecha1.FechaCadena, TextBox7.Tag, TextBox2.Tag, TextBox3.Text, TxtMoneda1.TxtMonedaBase, TextBox3.Text, EmpCodigo, TextBox1.Text, detAjustes)
+            k = sentOrdenFabricacion.Modificar(TextBox1.Tag, Fecha1.FechaCadena, TextBox7.Tag, TextBox2.Tag, TextBox3.Text, TxtMoneda1.TxtMonedaBase, TextBox4.Text, EmpCodigo, TextBox1.Text, detAjustes)
             If k = False Then
                 Mensaje("No se pudo modificar", WinPopup1)
                 Return
@@ -452,6 +453,7 @@ Partial Public Class Ordenfabricacion
 
         ' TextBox1 stays bound to dtCodigo, so the binding position chosen by the navigation
         ' methods decides which order's details are loaded.
+        TextBox1.DataBindings.Add(New Binding("Tag", dtCodigo, "CODORDENFABRICACION"))
         TextBox1.DataBindings.Add(New Binding("Text", dtCodigo, "CODORDENFABRICACION"))
 
         dtDescripcion.Rows.Clear()
