@@ -702,7 +702,7 @@ Partial Public Class PagoComisionVendedoresPorcentajeResumenPorCobros
         ' Only level 1 users can unlock the day limit, and only while it is still read-only.
         If UsuNivel = 1 Then
             If TxtMoneda2.ReadOnly = True Then
-                Dim Buscador = New AccesoModificar
+                Using Buscador As New AccesoModificar
                 Buscador.ShowDialog()
                 ' A Tag of True on the access dialog means the credentials were accepted;
                 ' TextBox2.Tag then carries the user code.
@@ -724,6 +724,7 @@ Partial Public Class PagoComisionVendedoresPorcentajeResumenPorCobros
                 Else
                     MsgBox("Clave incorrecta." & vbNewLine & "No puede modificar la cantidad de días.", MsgBoxStyle.Critical, "Control de Modificación")
                 End If
+                End Using
             End If
         Else
             Mensaje("No tiene el nivel requerido para utilizar este campo.")
