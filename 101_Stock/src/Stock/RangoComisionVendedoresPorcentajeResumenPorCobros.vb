@@ -681,7 +681,7 @@ Partial Public Class RangoComisionVendedoresPorcentajeResumenPorCobros
         If UsuNivel = 1 Then
             If TxtMoneda2.ReadOnly = True Then
                 'se llama al CL para comprobar pass de mofificacion
-                Dim obj As New AccesoModificar
+                Using obj As New AccesoModificar
                 obj.ShowDialog()
                 If obj.Tag = True Then
                     'permitir modificar
@@ -700,6 +700,7 @@ Partial Public Class RangoComisionVendedoresPorcentajeResumenPorCobros
                     'else cartel de error
                     MsgBox("Clave incorrecta." & vbCrLf & "No puede modificar la cantidad de días.", 16, "Control de Modificación")
                 End If
+                End Using
             End If
         Else
             Me.Mensaje("No tiene el nivel requerido para utilizar este campo.")
