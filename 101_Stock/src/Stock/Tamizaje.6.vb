@@ -93,7 +93,7 @@ Partial Public Class Tamizaje
         ' message. In new-row mode (0), any match is reported. Other EstadoDetalle values skip
         ' this check.
         For I = 0 To detAjustes.Rows.Count - 1
-            If EstadoDetalle = 2 And I <> Linea Then
+            If EstadoDetalle = 2 And I <> Linea - 1 Then
                 If detAjustes.Rows(I)("NumCedula") = TextBox10.Text Then
                     TextBox10.Focus()
                     Exit Sub
