@@ -394,7 +394,6 @@ Partial Public Class MovimientoHabitacion2
 
     Private Sub cmbPersonas_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbPersonas.SelectedIndexChanged
         If cargandoControles Then Exit Sub
-        ActualizarPrecioPorPersonas()
         GuardarDatosEstadia()
     End Sub
 
@@ -439,14 +438,6 @@ Partial Public Class MovimientoHabitacion2
                 Return precioBase
         End Select
     End Function
-
-    Private Sub ActualizarPrecioPorPersonas()
-        Dim cantidadPersonas = ObtenerCantidadPersonas()
-        precioAplicado = CalcularPrecioPorPersonas(cantidadPersonas)
-        _detalleHabitacion.CantidadPersonas = cantidadPersonas
-        _detalleHabitacion.PrecioHabitacion = precioAplicado
-        RecalcularTotalHabitacionPorTiempo()
-    End Sub
 
     ''' <summary>
     ''' The timeline is initial grace (G), base time (B), then grace (G) again. After that come
