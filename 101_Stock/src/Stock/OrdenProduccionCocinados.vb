@@ -500,6 +500,7 @@ Partial Public Class OrdenProduccionCocinados
             End If
 
             nomImpresora = ""
+            Dim errorConsulta As Boolean = False
             Try
 
                 ' The printer and last number come from the DETPC row matching the parent branch,
@@ -528,8 +529,9 @@ Partial Public Class OrdenProduccionCocinados
             Catch
 
                 ' Any lookup failure clears the voucher. Because the number is blank as well, the
-                ' Finally block also shows its no-range message and returns focus to the voucher
-                ' field.
+                ' Finally block also clears it and returns focus to the voucher field, without its
+                ' no-range message.
+                errorConsulta = True
                 Mensaje("A ocurrido un error con el nombre de impresora y el último número de comprobante", WinPopup1)
                 nomImpresora = ""
                 TextBox3.Tag = 0
@@ -541,7 +543,9 @@ Partial Public Class OrdenProduccionCocinados
                 ' This runs after success or failure. An empty number always drops the voucher, so
                 ' it has to be chosen again.
                 If TextBox4.Text = "" Then
-                    Mensaje("Este comprobante no tiene un rango de número asignado", WinPopup1)
+                    If Not errorConsulta Then
+                        Mensaje("Este comprobante no tiene un rango de número asignado", WinPopup1)
+                    End If
                     nomImpresora = ""
                     TextBox3.Tag = 0
                     TextBox3.Text = ""
