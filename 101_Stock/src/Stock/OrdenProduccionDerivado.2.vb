@@ -320,6 +320,7 @@ Partial Public Class OrdenProduccionDerivado
             If Not TextBox3.Tag = 0 Then
 
                 nomImpresora = ""
+                Dim errorConsulta As Boolean = False
                 Try
 
                     ' DETPC rows are keyed by the owning branch, the voucher type and this
@@ -346,6 +347,7 @@ Partial Public Class OrdenProduccionDerivado
                     End If
 
                 Catch
+                    errorConsulta = True
                     Mensaje("A ocurrido un error con el nombre de impresora y el último número de comprobante", WinPopup1)
                     nomImpresora = ""
                     TextBox3.Tag = 0
@@ -354,9 +356,11 @@ Partial Public Class OrdenProduccionDerivado
                     TextBox4.Text = ""
                 Finally
                     ' Finally also runs after the Catch, which has already blanked TextBox4, so an
-                    ' error shows both messages and the voucher is cleared.
+                    ' error shows only the Catch's message and the voucher is cleared.
                     If TextBox4.Text = "" Then
-                        Mensaje("Este comprobante no tiene un rango de número asignado", WinPopup1)
+                        If Not errorConsulta Then
+                            Mensaje("Este comprobante no tiene un rango de número asignado", WinPopup1)
+                        End If
                         nomImpresora = ""
                         TextBox3.Tag = 0
                         TextBox3.Text = ""
