@@ -248,6 +248,7 @@ Partial Public Class OrdenProduccionPasta
         If cmdGrabar.Enabled = True And TextBox3.ReadOnly = False And Not cmdGrabar.Text = "&Grabar Mod." Then
             If Not TextBox3.Tag = 0 Then
                 nomImpresora = ""
+                Dim errorConsulta As Boolean = False
                 Try
                     'selecciona el comprobante agregado para Orden de Produccion, en la configuracion de comprobantes para Prod. 
 
@@ -255,7 +256,8 @@ Partial Public Class OrdenProduccionPasta
                     If (CodComprobanteOrdenProdEntrada = 0) Then
                         MsgBox("Favor cargar comprobante para ingreso en Configuracion de Producción", MsgBoxStyle.Exclamation, "Orden Producción")
                         ' Return inside Try still runs the Finally block, which then sees the
-                        ' blank number and clears the voucher choice.
+                        ' blank number and clears the voucher choice without its range message.
+                        errorConsulta = True
                         TextBox4.Text = ""
                         Return
                     End If
@@ -281,8 +283,9 @@ Partial Public Class OrdenProduccionPasta
                         End If
                     End If
                 Catch
-                    ' After this the number is blank, so Finally also shows the range message and
-                    ' puts focus back on the voucher field.
+                    ' After this the number is blank, so Finally also clears the voucher (without
+                    ' the range message) and puts focus back on the voucher field.
+                    errorConsulta = True
                     Mensaje("A ocurrido un error con el nombre de impresora y el último número de comprobante", WinPopup1)
                     nomImpresora = ""
                     TextBox3.Tag = 0
@@ -293,7 +296,9 @@ Partial Public Class OrdenProduccionPasta
                     ' A blank number means no range or an exhausted range; the voucher choice is
                     ' cleared so the order cannot be saved with it.
                     If TextBox4.Text = "" Then
-                        Mensaje("Este comprobante no tiene un rango de número asignado", WinPopup1)
+                        If Not errorConsulta Then
+                            Mensaje("Este comprobante no tiene un rango de número asignado", WinPopup1)
+                        End If
                         nomImpresora = ""
                         TextBox3.Tag = 0
                         TextBox3.Text = ""
