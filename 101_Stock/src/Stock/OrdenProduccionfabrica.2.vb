@@ -24,6 +24,7 @@ Partial Public Class OrdenProduccionfabrica
                 End If
 
                 nomImpresora = ""
+                Dim errorConsulta As Boolean = False
                 Try
                     nomImpresora = funcion.Descripcion_Tabla("IMPRESORA", "DETPC", "CODSUCURSAL = " & codSucursalPertenece & " AND CODCOMPROBANTE = " & TextBox3.Tag & " AND IP", IpMaquina, EmpCodigo)
                     If funcion.Validar_Tabla_cod_string("ULTIMO", "DETPC", "CODSUCURSAL = " & codSucursalPertenece & " AND CODCOMPROBANTE = " & TextBox3.Tag & " AND IP", IpMaquina, EmpCodigo) Then
@@ -38,6 +39,7 @@ Partial Public Class OrdenProduccionfabrica
                         End If
                     End If
                 Catch
+                    errorConsulta = True
                     Mensaje("A ocurrido un error con el nombre de impresora y el último número de comprobante", WinPopup1)
                     nomImpresora = ""
                     TextBox3.Tag = 0
@@ -46,7 +48,9 @@ Partial Public Class OrdenProduccionfabrica
                     TextBox4.Text = ""
                 Finally
                     If TextBox4.Text = "" Then
-                        Mensaje("Este comprobante no tiene un rango de número asignado", WinPopup1)
+                        If Not errorConsulta Then
+                            Mensaje("Este comprobante no tiene un rango de número asignado", WinPopup1)
+                        End If
                         nomImpresora = ""
                         TextBox3.Tag = 0
                         TextBox3.Text = ""
