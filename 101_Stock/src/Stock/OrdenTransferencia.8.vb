@@ -125,6 +125,11 @@ Partial Public Class OrdenTransferencia
                 ' En caso de que la moneda sea distinta a la guardada en detalle venta necesito cambiar la moneda del producto
                 ' para que el costo sea el mismo.
                 If TextBox10.Tag <> TextBox6.Tag Then
+                    If Me.TxtMoneda15.Text.Length = 0 OrElse Me.TxtMoneda1.Text.Length = 0 OrElse CType(Me.TxtMoneda1.Text, Decimal) = 0 Then
+                        Mensaje("No existe una cotización cargada para la fecha " & TextBox5.Text & " , por favor ingrese una")
+                        detOrdenCompra.Clear()
+                        Exit Sub
+                    End If
 
                     Dim precioNeto As Decimal = Me.TxtMoneda4.Text
                     Dim CotizacionAMonedaProducto As Decimal = Me.TxtMoneda15.Text
@@ -133,7 +138,7 @@ Partial Public Class OrdenTransferencia
 
                     ' Converts the price through the product's rate into the customer's currency.
                     ' For example, 10 at a product rate of 4 and a customer rate of 2 gives 10 × 4
-                    ' / 2 = 20. A customer rate of 0 throws DivideByZeroException.
+                    ' / 2 = 20.
                     total = precioNeto * CotizacionAMonedaProducto
 
                     total = total / CotizacionAMonedaClientes
