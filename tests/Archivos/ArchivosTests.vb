@@ -295,6 +295,20 @@ Public Class ArchivosTests
         prioridad.Close()
     End Sub
 
+    ''' <summary>Grabar with the order box left empty asks for an order and saves nothing.</summary>
+    <Fact>
+    Public Sub PrioridadDePrecios_SinOrden_NoGraba()
+        Sesion.Abrir()
+        Dim prioridad = CType(Sesion.Pulsar("PrioridadDePreciosToolStripMenuItem"), PrecioPrioridad)
+        Pulsar(prioridad.cmdNuevo)
+        prioridad.TextBox2.Text = "P9"
+        prioridad.TextBox3.Text = "SIN ORDEN"
+        prioridad.TextBox4.Text = ""
+        Pulsar(prioridad.cmdGrabar)
+        Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM PRECIOPRIORIDAD WHERE NUMPRIORIDAD = 'P9'")))
+        prioridad.Close()
+    End Sub
+
     <Fact>
     Public Sub UnidadDeMedida_DesdeElMenu_GrabaLaUnidad()
         Sesion.Abrir()

@@ -371,6 +371,32 @@ Public Class TablasTests
         End Using
     End Sub
 
+    ''' <summary>Marcas: the brand picked in Buscar, not the one shown before, is the one Eliminar deletes.</summary>
+    <Fact>
+    Public Sub Marcas_EliminaLaMarcaElegidaEnBuscar()
+        Valor("INSERT INTO MARCAS (CODMARCAS, CODEMPRESA, NUMMARCAS, DESMARCAS) VALUES (8811, 1, 'M1', 'AA ELEGIDA'), (8812, 1, 'M2', 'ZZ ULTIMA')")
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim m = CType(Sesion.Pulsar("MarcaToolStripMenuItem"), MARCAS)
+            m.cmdUltimo.PerformClick()
+            Using reloj As New Timer With {.Interval = 200}
+                AddHandler reloj.Tick, Sub()
+                                           For Each buscador In Application.OpenForms.OfType(Of Buscar).ToArray()
+                                               buscador.TxtBuscar.Text = "ELEGIDA"
+                                               buscador.btnAceptar.PerformClick()
+                                           Next
+                                       End Sub
+                reloj.Start()
+                m.cmdBuscar.PerformClick()
+            End Using
+            Assert.Equal("M1", m.TextBox1.Text)
+            Confirmando(m.cmdEliminar)
+            Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM MARCAS WHERE CODMARCAS = 8811")))
+            Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM MARCAS WHERE CODMARCAS = 8812")))
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
     ''' <summary>
     ''' The table screens refuse a new row whose code is in use, and delete the row shown after the
     ''' question.
