@@ -6,14 +6,14 @@
 // the documents it keeps; a RUC lookup answers from the taxpayers file beside it. Settings are arguments:
 //   --port N (8480)  --data DIR (data beside the exe)  --contribuyentes FILE (contribuyentes.txt beside
 //   the exe)  --emisor RUC (80000000, the issuer's RUC without its check digit)
-// The JSON service of 080_FacturacionElectronica (CONFIGURACIONDE.URL = http://127.0.0.1:8480/):
+// The JSON service of FacturacionElectronica (CONFIGURACIONDE.URL = http://127.0.0.1:8480/):
 //   POST api/factura       one document {"factura"|"autofactura"|"notaCredito"|"notaDebito"|"notaRemision": ...}
 //   POST api/lote          a batch of them; GET api/lote/{protocol} the batch's answer
 //   GET  api/kude/{cdc}    the printable copy (KuDE, a PDF in base64); GET api/ruc/{ruc} a taxpayer
 //   GET  api/cdc/{cdc}     the document's state (CONFIGURACIONDE.DIRECCIONCDC)
 //   POST eventos/cancelacion, eventos/inutilizacion, eventos/nominacion
-// The invoice lookup of 051_FacturaElectronica: GET api/Consultas/Factura?codigo={cdc or number}.
-// The SOAP service of 089_JalreNix (any path, text/xml): see Soap.cs.
+// The invoice lookup of FacturaElectronica: GET api/Consultas/Factura?codigo={cdc or number}.
+// The SOAP service of JalreNix (any path, text/xml): see Soap.cs.
 using System;
 using System.Collections.Generic;
 using System.IO;

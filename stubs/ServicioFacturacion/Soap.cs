@@ -1,5 +1,5 @@
 // Part of the electronic-document service stand-in (see Servicio.cs): the SOAP operations that
-// 089_JalreNix posts as text/xml (to any path): Ws's anular and procesarLotePorFactura, RucConsulta's
+// JalreNix posts as text/xml (to any path): Ws's anular and procesarLotePorFactura, RucConsulta's
 // consultaRuc and ReEnvio_ReConsulta's consultaEstadoFactura and consultaFacturaXCdc. The answer's
 // elements carry the prefix ns2 in the request's namespace; what the service refuses or the authority
 // rejects is answered with ns2:mensajeError. Signed XML and KuDE go in base64; ns2:id is the CDC.

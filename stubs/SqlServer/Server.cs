@@ -1,7 +1,7 @@
 // Stand-in for Microsoft SQL Server: a plain server on this machine for the program's SqlClient connections.
 // Each database (Initial Catalog) is a SQLite file in the data folder; the schema's T-SQL files are
 // loaded into it at first use. Settings are arguments:
-//   --port N (14330)  --data DIR (data beside the exe)  --schema DIR (101_Stock/src/Database/Schema)
+//   --port N (14330)  --data DIR (data beside the exe)  --schema DIR (Stock/Database/Schema)
 //   --user NAME (sa)  --password TEXT (Stock.2024)  --database NAME (Net)  --run FILE.sql (runs it, e.g. a seed)
 using System;
 using System.Collections.Generic;
@@ -27,7 +27,7 @@ namespace SqlServer
             var srv = new Server();
             string exeDir = AppDomain.CurrentDomain.BaseDirectory;
             srv.DataDir = Path.Combine(exeDir, "data");
-            srv.SchemaDir = FindUp(exeDir, Path.Combine("101_Stock", "src", "Database", "Schema"));
+            srv.SchemaDir = FindUp(exeDir, Path.Combine("Stock", "Database", "Schema"));
             var runs = new List<string>();
             for (int i = 0; i + 1 < args.Length; i += 2)
             {

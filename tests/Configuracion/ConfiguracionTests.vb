@@ -4,7 +4,7 @@ Imports Stock
 Imports Xunit
 
 ''' <summary>
-''' Stock > Empresa and Configuración, and the reports of the same handler file (MDIStock2.12): each
+''' Stock > Empresa and Configuración, and the reports of the same handler file (MDIStock2.MenuEnviosYSistema): each
 ''' menu item opens its screen from the main window, and the screen writes or lists its rows on the
 ''' SQL Server stand-in.
 ''' </summary>

@@ -3,7 +3,7 @@ Imports Stock
 Imports Xunit
 
 ''' <summary>
-''' The report screens of MDIStock2.13 (Compras/Ventas por Proveedor, Variación de Precio, Producto
+''' The report screens of MDIStock2.MenuRemisionYPendientes (Compras/Ventas por Proveedor, Variación de Precio, Producto
 ''' en Falta, Stock Valorizado por Compras, Control de Carga de Remisión), opened as their menu handlers open them: Mostrar shows the report in the viewer
 ''' with the rows of the day's documents (two purchases of one product at two costs and a sale of it).
 ''' </summary>

@@ -3,7 +3,7 @@ Imports Stock
 Imports Xunit
 
 ''' <summary>
-''' Informes > Ventas, Devoluciones, Estadísticos and Ranking (MDIStock2.11): each menu item opens
+''' Informes > Ventas, Devoluciones, Estadísticos and Ranking (MDIStock2.MenuInformesEstadisticos): each menu item opens
 ''' its screen from the main window, whose Mostrar lists the documents of the day: a sale of two
 ''' lines with a discount and a commission, a cancelled sale, a sales return, a purchase, a purchase
 ''' return and a transfer to a vehicle.

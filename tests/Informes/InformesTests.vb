@@ -10,7 +10,7 @@ Public Class InformesCollection
 End Class
 
 ''' <summary>
-''' The reports of Informes > Compras, Presupuestos and Ventas (MDIStock2.10) on their own SQL
+''' The reports of Informes > Compras, Presupuestos and Ventas (MDIStock2.MenuInformesVentas) on their own SQL
 ''' Server stand-in: a purchase, a sale, two quotes (one cancelled) and a cancelled sale in the
 ''' audit, each screen as its menu item opens it and what its Mostrar hands to the report.
 ''' </summary>

@@ -2,7 +2,7 @@ Imports Stock
 Imports Xunit
 
 ''' <summary>
-''' Informes > Listados (MDIStock2.8): each menu item opens its range screen, whose Mostrar fills its report
+''' Informes > Listados (MDIStock2.MenuProcesosYListados): each menu item opens its range screen, whose Mostrar fills its report
 ''' with the rows of the stand-in that fall in the ranges (all of them, with the ranges left empty).
 ''' </summary>
 <Collection("ListadosYProcesos")>

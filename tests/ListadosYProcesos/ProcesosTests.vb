@@ -2,7 +2,7 @@ Imports Stock
 Imports Xunit
 
 ''' <summary>
-''' Procesos (MDIStock2.8): each menu item's screen does its work on the stand-in. The sales, returns and
+''' Procesos (MDIStock2.MenuProcesosYListados): each menu item's screen does its work on the stand-in. The sales, returns and
 ''' estimates to void are typed by voucher type and number, as the user does; the dialogs' questions get Yes.
 ''' </summary>
 <Collection("ListadosYProcesos")>

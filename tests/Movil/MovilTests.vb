@@ -3,7 +3,7 @@ Imports Stock
 Imports Xunit
 
 ''' <summary>
-''' The rest of MDIStock2.12's items: Informes > Norvodor Movil's counts of the orders and sales sent
+''' The rest of MDIStock2.MenuEnviosYSistema's items: Informes > Norvodor Movil's counts of the orders and sales sent
 ''' from the mobile today, Configuración > Porcentaje de Interés and Ayuda > Contenido, each from the
 ''' main window's menu on the SQL Server stand-in.
 ''' </summary>

@@ -10,7 +10,7 @@ Public Class MovimientosVentasCollection
 End Class
 
 ''' <summary>
-''' The Movimientos and sales menus (MDIStock2.6, MDIStock2.7) from the logged-in main window on the
+''' The Movimientos and sales menus (MDIStock2.MenuMovimientos, MDIStock2.MenuVentasYConsultas) from the logged-in main window on the
 ''' SQL Server stand-in: a sale through Ventas (Show Room), a return through DevolucionFE with the
 ''' customer's receipt it opens, a sale that Ventas refuses, and each item of the menus opening its
 ''' screen. The currencies 1 and 2 at 1 today, VAT 10, a customer with a seller and a collector, the

@@ -8,7 +8,7 @@ Public Class RemisionCollection
 End Class
 
 ''' <summary>
-''' The delivery notes and the stock lists of MDIStock2.13, opened through their items on the main
+''' The delivery notes and the stock lists of MDIStock2.MenuRemisionYPendientes, opened through their items on the main
 ''' window as a logged-in user does: a delivery note of a sale of two products (Remisión) and its
 ''' voiding (Anular Remisión), Stock en Falta, and each item of those menus opening its screen.
 ''' </summary>
@@ -267,9 +267,9 @@ Public Class RemisionTests
         End Using
     End Sub
 
-    ''' <summary>Each item of the menus that MDIStock2.13 handles opens its screen (as a window of the main one, or as a dialog).</summary>
+    ''' <summary>Each item of the menus that MDIStock2.MenuRemisionYPendientes handles opens its screen (as a window of the main one, or as a dialog).</summary>
     <Fact>
-    Public Sub MenusDeMDIStock2_13_CadaItemAbreSuPantalla()
+    Public Sub MenusDeMDIStock2_MenuRemisionYPendientes_CadaItemAbreSuPantalla()
         Dim pantallas As New Dictionary(Of String, Type) From {
             {"VariaciónDePrecioToolStripMenuItem", GetType(ProductosVariacionPrecio)}, {"ProductosConStockMinimoOCeroToolStripMenuItem", GetType(ProductoStockMinimo)},
             {"StockValorizadoComprasToolStripMenuItem", GetType(StockValorizadoCompras)}, {"PruebaToolStripMenuItem", GetType(StockEnFalta)},

@@ -4,7 +4,7 @@ Imports CrystalDecisions.Shared
 Imports Xunit
 
 ''' <summary>
-''' The sales ranking of 177_ReportesGraficos: Graficos fills the DsInforme data set (101's
+''' The sales ranking of ReportesGraficos: Graficos fills the DsInforme data set (101's
 ''' DsInforme.xsd) from the sales on the SQL Server stand-in, and its report class exports the rows.
 ''' </summary>
 <Collection("SqlServer")>

@@ -44,7 +44,7 @@ Public Class ServiciosTests
     Public Sub ConfiguracionDeCorreo_ElCorreoEnviadoLlegaAlServidorConfigurado()
         Using New Cultura("es-PY")
             Sesion.Abrir()
-            Dim f As New frmConfiguracionEmail ' as the menu's handler opens it (MDIStock2.13, not built yet)
+            Dim f As New frmConfiguracionEmail ' as the menu's handler opens it (MDIStock2.MenuRemisionYPendientes)
             Principal.MDI.AbreForm(f)
             f.txtHost.Text = "localhost"
             f.txtPuerto.Text = CStr(servicios.PuertoCorreo)

@@ -5,7 +5,7 @@ Imports Xunit
 
 ''' <summary>
 ''' Starts the SQL Server stand-in (stubs/SqlServer) on a free port of this machine, with a new database
-''' in a temporary folder holding the schema and the seed (101_Stock/src/Database), for the tests that
+''' in a temporary folder holding the schema and the seed (Stock/Database), for the tests that
 ''' need a database, and stops it after them. It writes Total.xml and Total_Producto.xml beside the test
 ''' assembly, so that the program's own data classes connect to it as they do beside the exe.
 ''' Use: put the test class in &lt;Collection("SqlServer")&gt; and take a SqlServerFixture in its Sub New.
@@ -21,7 +21,7 @@ Public Class SqlServerFixture
         Dim puerto = PuertoLibre()
         Dim salida = AppDomain.CurrentDomain.BaseDirectory
         carpeta = Path.Combine(Path.GetTempPath(), "sqlserver-" & Guid.NewGuid().ToString("N"))
-        proceso = Iniciar("SqlServer", $"--port {puerto} --data ""{carpeta}"" --run ""{Path.Combine(Raiz(), "101_Stock", "src", "Database", "seed.sql")}""", puerto)
+        proceso = Iniciar("SqlServer", $"--port {puerto} --data ""{carpeta}"" --run ""{Path.Combine(Raiz(), "Stock", "Database", "seed.sql")}""", puerto)
         ConnectionString = $"Data Source=localhost,{puerto};Initial Catalog=Net;User ID=sa;Password=Stock.2024"
         Dim xml = $"<?xml version=""1.0"" encoding=""utf-8""?><configuration><Usuario><add key=""Conect"" value=""{ConnectionString}""/></Usuario></configuration>"
         File.WriteAllText(Path.Combine(salida, "Total.xml"), xml)

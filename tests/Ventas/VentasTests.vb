@@ -8,7 +8,7 @@ Public Class VentasCollection
 End Class
 
 ''' <summary>
-''' The sales side of the menu (MDIStock2.7) on the SQL Server stand-in, in the session that the login
+''' The sales side of the menu (MDIStock2.MenuVentasYConsultas) on the SQL Server stand-in, in the session that the login
 ''' leaves (company 1, branch 1, user 1): each screen as its menu handler creates it, driven through its
 ''' own buttons.
 ''' </summary>

@@ -1,6 +1,0 @@
-Namespace Stock
-Partial Class EstadisticoComprasProveedor
-    Inherits MetroFramework.Forms.MetroForm
-
-End Class
-End Namespace

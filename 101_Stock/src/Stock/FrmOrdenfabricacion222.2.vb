@@ -1,6 +1,0 @@
-Namespace Stock
-Partial Public Class FrmOrdenfabricacion222
-    Inherits System.Windows.Forms.Form
-
-End Class
-End Namespace
