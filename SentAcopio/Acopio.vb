@@ -410,10 +410,11 @@ Public Class Acopio
         Dim bd As New ABD
         cnn = bd.Abrir()
         sql = ""
-        sql = "SELECT rtrim(" & nombre_campo & ") AS rango2 FROM " & nombre_tabla & " where " & campo_buscado & " = " & variable_ingresada & " and codempresa = " & codigo_empresa & " " & condicion & " "
+        sql = "SELECT rtrim(" & nombre_campo & ") AS rango2 FROM " & nombre_tabla & " where " & campo_buscado & " = @VALOR and codempresa = " & codigo_empresa & " " & condicion & " "
 
         Try
             cmd = New SqlCommand(sql, cnn)
+            cmd.Parameters.AddWithValue("@VALOR", If(variable_ingresada, ""))
             dr = cmd.ExecuteReader
             Try
                 dr.Read()
