@@ -153,14 +153,20 @@ Partial Public Class MDIStock2
         End If
     End Sub
 
-    ''' <summary>
-    ''' Opens the exchange-rate screen with no access check and no permission pass.
-    ''' Principal.ModuloCodigo keeps whatever value the last menu item set.
-    ''' </summary>
     Private Sub CotizaciónDeMonedasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CotizaciónDeMonedasToolStripMenuItem.Click
         Dim frm As New Cotizacion
+        Principal.ModuloCodigo = "Cotización de Monedas"
+        If sentFuncion.Entrar_OpciondeMenu(Principal.UsuCodigo, Principal.ModuloCodigo, Principal.EmpCodigo, Principal.NumSistemas) = 0 Then
+            MsgBox("Acceso Denegado", 16, "Control de Acceso")
+        Else
+            AbreForm(frm)
 
-        AbreForm(frm)
+
+            If sentFuncion.Otorgarpermisos_sin_AlgunControl(Principal.ModuloCodigo, Principal.NumSistemas, Principal.UsuCodigo, "MODULOS", "USUARIO", "SISTEMAS", "MODULOUSUARIO", Nothing, frm.cmdGrabar, frm.cmdEliminar, Nothing, Nothing, Nothing, Nothing, Nothing, Principal.EmpCodigo) = False Then
+                MsgBox("Usuario no tiene Permiso", 64, "Error")
+            End If
+
+        End If
     End Sub
 
     Private Sub RutasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RutasToolStripMenuItem.Click

@@ -232,6 +232,18 @@ Public Class TablasTests
         End Using
     End Sub
 
+    ''' <summary>A user with no rights on the module (no MODULOUSUARIO row) is refused: the screen does not open.</summary>
+    <Fact>
+    Public Sub CotizacionDeMonedas_SinElModuloNoSeAbre()
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Principal.UsuCodigo = 99
+            Assert.Null(Sesion.Pulsar("CotizaciónDeMonedasToolStripMenuItem"))
+            Assert.Contains("Acceso Denegado", Sesion.Mensajes)
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub DatosCtaBancariaClientes_GrabaLaCuentaDelCliente()
         Valor("INSERT INTO CLIENTES (CODCLIENTE, CODEMPRESA, NUMCLIENTE, APELLIDO, NOMBRE) VALUES (50, 1, 'C50', 'GOMEZ', 'ANA')")
