@@ -73,7 +73,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
                     contraseña = InputBox("Ingrese su Password de Administrador")
 
                     If Not contraseña = "" Then
-                        existen = Validar_Tabla("NIVELCUENTA", "USUARIO", "PASSUSUARIO", contraseña, 1, True)
+                        existen = Validar_Tabla("NIVELCUENTA", "USUARIO", "PASSUSUARIO", contraseña.Replace("'", "''"), 1, True)
 
                         If existen <> 1 Then
                             TxtFechaVenta.Focus()
@@ -109,7 +109,7 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
                     contraseña = InputBox("Ingrese su Password de Administrador")
 
                     If Not contraseña = "" Then
-                        existen = Validar_Tabla("NIVELCUENTA", "USUARIO", "PASSUSUARIO", contraseña, 1, True)
+                        existen = Validar_Tabla("NIVELCUENTA", "USUARIO", "PASSUSUARIO", contraseña.Replace("'", "''"), 1, True)
 
                         If existen <> 1 Then
                             TxtFechaVenta.Focus()
@@ -193,8 +193,8 @@ Partial Public Class VentaUnif_Anticipo_2023_para_probar
         ruc = ""
         cedula = ""
 
-        ruc = Descripcion_Tabla("RUC", "CLIENTES", "NUMCLIENTE", TxtCliente.Text, EmpCodigo, True)
-        cedula = Descripcion_Tabla("NUMCEDULA", "CLIENTES", "NUMCLIENTE", TxtCliente.Text, EmpCodigo, True)
+        ruc = Descripcion_Tabla("RUC", "CLIENTES", "NUMCLIENTE", TxtCliente.Text.Replace("'", "''"), EmpCodigo, True)
+        cedula = Descripcion_Tabla("NUMCEDULA", "CLIENTES", "NUMCLIENTE", TxtCliente.Text.Replace("'", "''"), EmpCodigo, True)
         If ruc = "" And cedula = "" Then
             ConfirmarCliente()
             If sino = "NO" Or sino = "" Then
