@@ -195,7 +195,7 @@ Partial Public Class DevolucionTORVELIX
         End If
 
         FEC_TEM1 = Me.Fecha1.Text
-        If funcion.Maximo("CODCOBRANZA", "COBRANZAS WHERE CODCOMPROBANTE = " & Me.TextBox3.Tag & " " & "AND NUMCOMPROBANTE = " & Me.TextBox4.Text & " ") > 0 Then
+        If Val(funcion.Tabla_Parametros("SELECT MAX(CODCOBRANZA) FROM COBRANZAS WHERE CODCOMPROBANTE = @COMPROBANTE AND NUMCOMPROBANTE = @NUMERO", "@COMPROBANTE", Val(Me.TextBox3.Tag), "@NUMERO", Me.TextBox4.Text).Rows(0)(0).ToString) > 0 Then
             Mensajes("Esta Devolución no se puede modificar porque ya fue aplicada.")
         Else
             Dim msg As New frmMensaje
