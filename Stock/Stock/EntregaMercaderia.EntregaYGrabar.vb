@@ -277,6 +277,9 @@ Partial Public Class EntregaMercaderia
             End If
             ' The authorizing user's code is passed to insertar2 with the delivery.
             acceso = ob.TextBox1.Tag
+        Else
+            MsgBox("Acceso Denegado... Usted no puede grabar este comprobante!!!", MsgBoxStyle.Critical, "Control de Acceso")
+            Exit Sub
         End If
 
         Dim dblCantidad As Decimal
