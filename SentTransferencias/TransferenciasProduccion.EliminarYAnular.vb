@@ -161,9 +161,11 @@ Partial Public Class TransferenciasProduccion
                 cmd.ExecuteNonQuery()
 
                 sql = ""
-                sql = " UPDATE TRANSFERENCIABALANCEADO SET ESTADO = 0  WHERE ESTADO <> 2 AND CODTICKETBAL = " & CodticketBal & ""
+                sql = " UPDATE TRANSFERENCIABALANCEADO SET ESTADO = 0  WHERE ESTADO <> 2 AND CODTICKETBAL = @CODTICKETBAL"
                 cmd.CommandText = sql
+                cmd.Parameters.AddWithValue("@CODTICKETBAL", CodticketBal)
                 cmd.ExecuteNonQuery()
+                cmd.Parameters.Clear()
             End If
 
             auditoria.InsertarMovimiento("Transferencia-Produccion", _
@@ -351,9 +353,11 @@ Partial Public Class TransferenciasProduccion
                 cmd.ExecuteNonQuery()
 
                 sql = ""
-                sql = " UPDATE TRANSFERENCIABALANCEADO SET ESTADO = 0  WHERE  CODTICKETBAL = " & CodticketBal & ""
+                sql = " UPDATE TRANSFERENCIABALANCEADO SET ESTADO = 0  WHERE  CODTICKETBAL = @CODTICKETBAL"
                 cmd.CommandText = sql
+                cmd.Parameters.AddWithValue("@CODTICKETBAL", CodticketBal)
                 cmd.ExecuteNonQuery()
+                cmd.Parameters.Clear()
             End If
 
             sql = ""
