@@ -342,13 +342,14 @@ update DETPC set ULTIMO = @NUMORDEN where IP = @IP and CODEMPRESA = " & EmpCodig
 CODBASE, CODLINEA, CODUNIDADMEDIDA, CODIGOCOLOR, observacion, 
 monto, CODPREPARADOR, cantidad, FECHATINTOMETRICO, nropresupuesto, FECGRA, HORAGRA, USAGRA, 
 FECELI, HORAELI, USUELI, MOTELI, CODEMPRESA )
-VALUES (" & ultimoNro & ", " & i + 1 & " , " & codSucursal & ", @CODCLIENTE, " & codigoBase & ", " & marca & ", " & medida & ", @CODIGOCOLOR, @OBSERVACION, " & monto & ", @CODPREPARADOR, " & cantidad_detalle & ",  getdate()  , " & NUMORDEN & " ,  getdate(), NULL, " & codUsuario & " , NULL,NULL,NULL,NULL,  " & EmpCodigo & " )"
+VALUES (" & ultimoNro & ", " & i + 1 & " , " & codSucursal & ", @CODCLIENTE, " & codigoBase & ", " & marca & ", " & medida & ", @CODIGOCOLOR, @OBSERVACION, @MONTO, @CODPREPARADOR, " & cantidad_detalle & ",  getdate()  , " & NUMORDEN & " ,  getdate(), NULL, " & codUsuario & " , NULL,NULL,NULL,NULL,  " & EmpCodigo & " )"
                 cmd.CommandText = sql
                 cmd.Parameters.Clear()
                 cmd.Parameters.AddWithValue("@CODIGOCOLOR", codigo)
                 cmd.Parameters.AddWithValue("@OBSERVACION", observacion)
                 cmd.Parameters.AddWithValue("@CODCLIENTE", cliente)
                 cmd.Parameters.AddWithValue("@CODPREPARADOR", preparador)
+                cmd.Parameters.AddWithValue("@MONTO", monto)
                 cmd.ExecuteNonQuery()
                 cmd.Parameters.Clear()
 
@@ -443,13 +444,15 @@ VALUES (" & ultimoNro & ", " & i + 1 & " , " & codSucursal & ", @CODCLIENTE, " &
  CODBASE, CODLINEA, CODUNIDADMEDIDA, CODIGOCOLOR, observacion, 
  monto, CODPREPARADOR, cantidad, FECHATINTOMETRICO,  nropresupuesto, FECGRA, HORAGRA, USAGRA, 
  FECELI, HORAELI, USUELI, MOTELI, CODEMPRESA, CODPRODUCTO)
- VALUES (" & ultimoNro & ", " & i + 1 & " ,  " & codSucursal & ", @CODCLIENTE,  " & detVentas.Rows(i).Item("CODBASE") & ", " & detVentas.Rows(i).Item("CODMARCA") & ", " & detVentas.Rows(i).Item("CODMEDIDA") & ", @CODIGOCOLOR, @OBSERVACION, " & monto & ",  @CODPREPARADOR, " & cantidad_detalle & ",  getdate(),  " & "  NULL  ,  getdate(), NULL,  " & " " & codUsuario & " , NULL, NULL, NULL, NULL,  " & " " & EmpCodigo & ", " & detVentas.Rows(i).Item("CodProducto") & ")"
+ VALUES (" & ultimoNro & ", " & i + 1 & " ,  " & codSucursal & ", @CODCLIENTE,  " & detVentas.Rows(i).Item("CODBASE") & ", " & detVentas.Rows(i).Item("CODMARCA") & ", " & detVentas.Rows(i).Item("CODMEDIDA") & ", @CODIGOCOLOR, @OBSERVACION, @MONTO,  @CODPREPARADOR, @CANTIDAD,  getdate(),  " & "  NULL  ,  getdate(), NULL,  " & " " & codUsuario & " , NULL, NULL, NULL, NULL,  " & " " & EmpCodigo & ", " & detVentas.Rows(i).Item("CodProducto") & ")"
                 cmd.CommandText = sql
                 cmd.Parameters.Clear()
                 cmd.Parameters.AddWithValue("@CODIGOCOLOR", codigo)
                 cmd.Parameters.AddWithValue("@OBSERVACION", observacion)
                 cmd.Parameters.AddWithValue("@CODCLIENTE", cliente)
                 cmd.Parameters.AddWithValue("@CODPREPARADOR", preparador)
+                cmd.Parameters.AddWithValue("@MONTO", monto)
+                cmd.Parameters.AddWithValue("@CANTIDAD", cantidad_detalle)
                 cmd.ExecuteNonQuery()
                 cmd.Parameters.Clear()
 
@@ -790,13 +793,15 @@ while @CONDICION = 10
  CODBASE, CODLINEA, CODUNIDADMEDIDA, CODIGOCOLOR, observacion, 
  monto, CODPREPARADOR, cantidad, FECHATINTOMETRICO,  nropresupuesto, FECGRA, HORAGRA, USAGRA, 
  FECELI, HORAELI, USUELI, MOTELI, CODEMPRESA, CODPRODUCTO)
- VALUES (" & ultimoNro & ", " & i + 1 & " ,  " & codSucursal & ", @CODCLIENTE,  " & codigoBase & ", " & marca & ",  " & medida & ", @CODIGOCOLOR,  @OBSERVACION, " & monto & ",  @CODPREPARADOR, " & cantidad_detalle & ",  getdate(),  " & NUMORDEN & " ,  getdate(), NULL,  " & codUsuario & " , NULL, NULL, NULL, NULL,  " & EmpCodigo & ", " & detVentas.Rows(i).Item("CodProducto") & ")"
+ VALUES (" & ultimoNro & ", " & i + 1 & " ,  " & codSucursal & ", @CODCLIENTE,  " & codigoBase & ", " & marca & ",  " & medida & ", @CODIGOCOLOR,  @OBSERVACION, @MONTO,  @CODPREPARADOR, @CANTIDAD,  getdate(),  " & NUMORDEN & " ,  getdate(), NULL,  " & codUsuario & " , NULL, NULL, NULL, NULL,  " & EmpCodigo & ", " & detVentas.Rows(i).Item("CodProducto") & ")"
                 cmd.CommandText = sql
                 cmd.Parameters.Clear()
                 cmd.Parameters.AddWithValue("@CODIGOCOLOR", codigo)
                 cmd.Parameters.AddWithValue("@OBSERVACION", observacion)
                 cmd.Parameters.AddWithValue("@CODCLIENTE", cliente)
                 cmd.Parameters.AddWithValue("@CODPREPARADOR", preparador)
+                cmd.Parameters.AddWithValue("@MONTO", monto)
+                cmd.Parameters.AddWithValue("@CANTIDAD", cantidad_detalle)
                 cmd.ExecuteNonQuery()
                 cmd.Parameters.Clear()
 
