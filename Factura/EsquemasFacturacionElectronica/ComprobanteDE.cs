@@ -964,12 +964,11 @@ namespace EsquemasFacturacionElectronica
             private int? codigoEspecificoDncpField;
 
             /// <summary>
-            /// Product and package codes are int?, so they only hold values up to 2,147,483,647.
-            /// Longer numeric codes will not fit and must not be forced into this field.
+            /// Product and package codes are long?, so a 13- or 14-digit GTIN fits.
             /// </summary>
-            private int? codigoProductoGtinField;
+            private long? codigoProductoGtinField;
 
-            private int? codigoPaqueteGtinField;
+            private long? codigoPaqueteGtinField;
 
             private string informacionExtraItemField;
 
@@ -1064,13 +1063,13 @@ namespace EsquemasFacturacionElectronica
                 set => codigoEspecificoDncpField = value;
             }
 
-            public int? codigoProductoGtin
+            public long? codigoProductoGtin
             {
                 get => codigoProductoGtinField;
                 set => codigoProductoGtinField = value;
             }
 
-            public int? codigoPaqueteGtin
+            public long? codigoPaqueteGtin
             {
                 get => codigoPaqueteGtinField;
                 set => codigoPaqueteGtinField = value;

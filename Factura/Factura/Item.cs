@@ -13,15 +13,15 @@ namespace Factura
         public decimal? valorTotalBrutoPorItem { get; set; }
         public decimal? valorTotalVentaItem { get; set; }
         /// <summary>
-        /// The customs and GTIN codes are int, so leading zeros or codes longer than int's range
-        /// cannot be stored.
+        /// The customs codes are int, so leading zeros or codes longer than int's range cannot be
+        /// stored; the GTIN codes are long, so a 13- or 14-digit barcode fits.
         /// </summary>
         public int? partidaArancelariaItem { get; set; }
         public int? ncmItem { get; set; }
         public int? codigoGeneralDncp { get; set; }
         public int? codigoEspecificoDncp { get; set; }
-        public int? codigoProductoGtin { get; set; }
-        public int? codigoPaqueteGtin { get; set; }
+        public long? codigoProductoGtin { get; set; }
+        public long? codigoPaqueteGtin { get; set; }
         public string informacionExtraItem { get; set; }
         /// <summary>
         /// Discount and advance values are stored as given. No line total is recomputed from them.

@@ -16,15 +16,16 @@ namespace NotaCredito
         public decimal? valorTotalBrutoPorItem { get; set; }
         public decimal? valorTotalVentaItem { get; set; }
         /// <summary>
-        /// The customs, classification and GTIN codes are int, so codes longer than int's range or
-        /// with leading zeros cannot be stored here.
+        /// The customs and classification codes are int, so codes longer than int's range or with
+        /// leading zeros cannot be stored here; the GTIN codes are long, so a 13- or 14-digit
+        /// barcode fits.
         /// </summary>
         public int? partidaArancelariaItem { get; set; }
         public int? ncmItem { get; set; }
         public int? codigoGeneralDncp { get; set; }
         public int? codigoEspecificoDncp { get; set; }
-        public int? codigoProductoGtin { get; set; }
-        public int? codigoPaqueteGtin { get; set; }
+        public long? codigoProductoGtin { get; set; }
+        public long? codigoPaqueteGtin { get; set; }
         public string informacionExtraItem { get; set; }
         /// <summary>
         /// Discounts and advances are stored as given. No total on this line is recalculated from
