@@ -138,7 +138,7 @@ Public Class ProduccionGraseriaProduccion
         Try
             sql = ""
             sql = "UPDATE PRODGRASERIACONFIG SET CODSUBPRODUCTO = " & codproducto & _
-                  "WHERE CODEMPRESA = " & codproducto & ""
+                  " WHERE CODSUBPRODUCTO = " & codproducto & ""
             cmd.Connection = sqlc
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
