@@ -297,12 +297,12 @@ Partial Public Class Ventas
 
 
                 sql = ""
-                ' Lines are matched by sale and product, not by line number. If one product
-                ' appears on several lines, every pass updates all of them, and the last row's
-                ' percentage is the one that stays.
+                ' Lines are matched by sale, product and line number (the rows come in line order,
+                ' numbered from 1 as the sale was saved), so a product on several lines keeps
+                ' each line's own percentage.
                 sql = "UPDATE VENTASDETALLE SET " &
                         "PORCENCOMI = @PORCENCOMI WHERE CODVENTA = " & cod_venta & " AND " &
-                        "CODPRODUCTO = @CODPRODUCTO  "
+                        "CODPRODUCTO = @CODPRODUCTO AND LINEANUMERO = @LINEANUMERO "
 
 
 
@@ -310,6 +310,7 @@ Partial Public Class Ventas
                 command.Parameters.Clear()
                 command.Parameters.AddWithValue("@PORCENCOMI", Decimal.Parse(valor_np, System.Globalization.CultureInfo.InvariantCulture))
                 command.Parameters.AddWithValue("@CODPRODUCTO", detalles.Rows(i).Item("Codproducto"))
+                command.Parameters.AddWithValue("@LINEANUMERO", i + 1)
                 command.ExecuteNonQuery()
             Next
             command.Parameters.Clear()

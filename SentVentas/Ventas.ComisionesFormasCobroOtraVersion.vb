@@ -122,16 +122,16 @@ Partial Public Class Ventas
                 auxPorcenComision = auxPorcenComision.Replace(".", "")
                 auxPorcenComision = auxPorcenComision.Replace(",", ".")
                 sql = ""
-                ' Rows are matched by sale and product only. If a product appears on several lines
-                ' of the same sale, every one of those rows ends with the percentage from the last
-                ' matching row in the table.
+                ' Rows are matched by sale, product and line number (the rows come in line order,
+                ' numbered from 1 as the sale was saved), so each line keeps its own percentage.
                 sql = "UPDATE VENTASDETALLE SET PORCENCOMI = @PORCENCOMI WHERE CODVENTA = " & cod_venta &
-                      " AND CODPRODUCTO = @CODPRODUCTO  "
+                      " AND CODPRODUCTO = @CODPRODUCTO AND LINEANUMERO = @LINEANUMERO "
 
                 cmd.CommandText = sql
                 cmd.Parameters.Clear()
                 cmd.Parameters.AddWithValue("@PORCENCOMI", Decimal.Parse(auxPorcenComision, System.Globalization.CultureInfo.InvariantCulture))
                 cmd.Parameters.AddWithValue("@CODPRODUCTO", detalles.Rows(cont)("Codproducto"))
+                cmd.Parameters.AddWithValue("@LINEANUMERO", cont + 1)
                 cmd.ExecuteNonQuery()
             Next
             ' Parameters are cleared so the audit call does not inherit @PORCENCOMI and
