@@ -321,9 +321,9 @@ Partial Public Class ActivarVentana
     End Sub
 
     ''' <summary>
-    ''' TextBox1 and TextBox4 are checked only for being non-blank. The update is keyed on
-    ''' Principal's company, branch, IP and user values, plus TextBox3.Tag. The form is cleared
-    ''' whatever the result.
+    ''' TextBox1 and TextBox4 are checked only for being non-blank. The update is keyed on the
+    ''' machine looked up (TextBox1's IP, TextBox4.Tag's branch) in Principal's company, plus
+    ''' TextBox3.Tag. The form is cleared whatever the result.
     ''' </summary>
     Public Sub Activar()
 
@@ -340,7 +340,7 @@ Partial Public Class ActivarVentana
         End If
 
         If Me.cmdActivar.Text = "&Activar" Then
-            If Not Me.sentdetpc.ModificarActivoDetpc(Principal.EmpCodigo, Principal.SucCodigo, Principal.IpMaquina, Me.TextBox3.Tag, Principal.UsuCodigo, 0) Then
+            If Not Me.sentdetpc.ModificarActivoDetpc(Principal.EmpCodigo, Me.TextBox4.Tag, Me.TextBox1.Text.Trim, Me.TextBox3.Tag, Principal.UsuCodigo, 0) Then
                 Me.Mensaje("Ha ocurrido un error al intentar desactivar esta máquina")
             Else
                 Me.Mensaje("Ventana activada exitosamente...")
@@ -625,7 +625,7 @@ Partial Public Class ActivarVentana
     ''' Makes the same update as Activar, without its field checks or the caption check.
     ''' </summary>
     Sub GrabarDetPc()
-        If Not Me.sentdetpc.ModificarActivoDetpc(Principal.EmpCodigo, Principal.SucCodigo, Principal.IpMaquina, Me.TextBox3.Tag, Principal.UsuCodigo, 0) Then
+        If Not Me.sentdetpc.ModificarActivoDetpc(Principal.EmpCodigo, Me.TextBox4.Tag, Me.TextBox1.Text.Trim, Me.TextBox3.Tag, Principal.UsuCodigo, 0) Then
             Me.Mensaje("Ha ocurrido un error al intentar desactivar esta máquina")
         End If
     End Sub
