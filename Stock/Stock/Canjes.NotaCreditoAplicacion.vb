@@ -23,7 +23,7 @@ Partial Public Class Canjes
             factura = detOrdenCompra.Rows(i).Item("numero")
             j = funcion.Validar_Tabla("MODALIDADPAGO", "COMPRAS", "CODCOMPRA", ncstoqid, EmpCodigo)
             If j = 0 Then
-                Return True
+                Continue For
             End If
 
             totalSaldoFactura = sentDevolucion.SaldoFactura(ncstoqid)
