@@ -51,10 +51,11 @@ Partial Public Class sentMantenimientoPrecio
 
     ''' <summary>
     ''' Actualización de Marca por Madre: the line chosen (the screen looks the code up in LINEA)
-    ''' for every product whose code begins with the parent code.
+    ''' for every product whose code begins with the parent code, of the colours of condiciones (on CO).
     ''' </summary>
-    Public Function ActualizarMarca(ByVal Codigo_Usuario As Long, ByVal Codigo_Empresa As Long, ByVal madre As String, ByVal codLinea As Object) As Boolean
-        Return Ejecutar("UPDATE PRODUCTOS SET CODLINEA = @LINEA, CODUSUARIO = @USUARIO WHERE CODEMPRESA = @EMPRESA AND CODIGOBARRA LIKE @MADRE + '%'",
+    Public Function ActualizarMarca(ByVal Codigo_Usuario As Long, ByVal Codigo_Empresa As Long, ByVal madre As String, ByVal codLinea As Object, ByVal condiciones As String) As Boolean
+        Return Ejecutar("UPDATE P SET CODLINEA = @LINEA, CODUSUARIO = @USUARIO FROM PRODUCTOS P LEFT JOIN COLOR CO ON CO.NUMCOLOR = P.NUMCOLOR AND CO.CODEMPRESA = P.CODEMPRESA " &
+            "WHERE P.CODEMPRESA = @EMPRESA AND P.CODIGOBARRA LIKE @MADRE + '%' " & condiciones,
                         Codigo_Usuario, Codigo_Empresa, "@LINEA", codLinea, "@MADRE", madre)
     End Function
 

@@ -255,21 +255,23 @@ Partial Public Class ActualizaciondeMArcaPorMadre
     ''' &gt;= '12' ". The values are always quoted, so the comparison is done on text.
     ''' </summary>
     Private Sub ArmarCondicion()
+        condiciones = ""
         If TextBox2.Text.Trim.Length <> 0 And TextBox3.Text.Trim.Length <> 0 Then
-            condiciones += "AND CO.NUMCOLOR >= '" + TextBox2.Text.Trim + "' AND CO.NUMCOLOR <= '" + TextBox3.Text.Trim + "' "
+            condiciones += "AND CO.NUMCOLOR >= '" + TextBox2.Text.Trim.Replace("'", "''") + "' AND CO.NUMCOLOR <= '" + TextBox3.Text.Trim.Replace("'", "''") + "' "
         End If
         If TextBox2.Text.Trim.Length <> 0 And TextBox3.Text.Trim.Length = 0 Then
-            condiciones += "AND CO.NUMCOLOR >= '" + TextBox2.Text.Trim + "' "
+            condiciones += "AND CO.NUMCOLOR >= '" + TextBox2.Text.Trim.Replace("'", "''") + "' "
         End If
         If TextBox2.Text.Trim.Length = 0 And TextBox3.Text.Trim.Length <> 0 Then
-            condiciones += "AND CO.NUMCOLOR <= '" + TextBox3.Text.Trim + "' "
+            condiciones += "AND CO.NUMCOLOR <= '" + TextBox3.Text.Trim.Replace("'", "''") + "' "
         End If
     End Sub
     Private Sub ActualizarMarca()
         Dim Frm As New frmMensaje
-        ' Counts every product whose barcode begins with the parent code. Single quotes are
-        ' doubled so that a quote typed in the code stays inside the string literal.
-        cantidad = Funcion.ExecuteScalar("select count(*) FROM PRODUCTOS WHERE CODIGOBARRA like  '" + Me.TextBox9.Text.Replace("'", "''") + "%' ")
+        ' Counts every product whose barcode begins with the parent code, of the colours of
+        ' condiciones. Single quotes are doubled so that a quote typed in the code stays inside
+        ' the string literal.
+        cantidad = Funcion.ExecuteScalar("select count(*) FROM PRODUCTOS P LEFT JOIN COLOR CO ON CO.NUMCOLOR = P.NUMCOLOR AND CO.CODEMPRESA = P.CODEMPRESA WHERE CODIGOBARRA like  '" + Me.TextBox9.Text.Replace("'", "''") + "%' " + condiciones)
         Frm.lblMensaje.Text = "Desea actualizar la marca ? se estaran modificando " & cantidad & " Productos "
         Frm.ShowDialog()
         ' Only an explicit Yes goes on to the update; any other way of closing the dialog changes
@@ -277,7 +279,7 @@ Partial Public Class ActualizaciondeMArcaPorMadre
         If Frm.DialogResult = Windows.Forms.DialogResult.Yes Then
             ' The brand is taken from TextBox10.Tag, not from its Text. This form never assigns
             ' Tag itself.
-            If sentMantenimientoPrecio.ActualizarMarca(UsuCodigo, EmpCodigo, Me.TextBox9.Text, Me.TextBox10.Tag) Then
+            If sentMantenimientoPrecio.ActualizarMarca(UsuCodigo, EmpCodigo, Me.TextBox9.Text, Me.TextBox10.Tag, condiciones) Then
                 Mensaje("Actualizaciones realizadas correctamente")
                 Limpiar()
             Else
