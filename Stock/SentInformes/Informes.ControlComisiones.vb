@@ -34,12 +34,12 @@ Partial Public Class Informes
             "FECHADESDE", fechaDesde, "FECHAHASTA", fechaHasta)
     End Function
 
-    ''' <summary>The dependants (CLIENTEDEPENDIENTE) of the customer codCliente, for Reportes.ClienteDependiente.</summary>
-    Public Function infClienteDependiente(ByVal codCliente As Long) As DataSet
+    ''' <summary>The dependants (CLIENTEDEPENDIENTE) of the customer codCliente, for Reportes.ClienteDependiente, by number (tipo 1) or in alphabetical order (0).</summary>
+    Public Function infClienteDependiente(ByVal codCliente As Long, ByVal tipo As Integer) As DataSet
         Return LlenarInforme("ClienteDependiente", "SELECT CL.NUMCLIENTE, ISNULL(RTRIM(CL.NOMBRE), '') + ' ' + ISNULL(RTRIM(CL.APELLIDO), '') AS CLIENTE, " &
             "RTRIM(D.CEDULADEPEN) AS CEDULADEPEN, RTRIM(D.APELLIDODEPEN) + ' ' + RTRIM(D.NOMBREDEPEN) AS DEPENDIENTE, D.ACTIVO " &
             "FROM CLIENTEDEPENDIENTE D INNER JOIN CLIENTES CL ON CL.CODCLIENTE = D.CODCLIENTE WHERE D.CODEMPRESA = @EMPRESA AND D.CODCLIENTE = @CLIENTE " &
-            "ORDER BY DEPENDIENTE", "@CLIENTE", codCliente)
+            "ORDER BY " & If(tipo = 1, "CEDULADEPEN", "DEPENDIENTE"), "@CLIENTE", codCliente)
     End Function
 
     ''' <summary>

@@ -526,7 +526,7 @@ Partial Public Class ClienteDependiente
         Ver = New VerInformes()
         reporte = New Reportes.ClienteDependiente()
         ' The report is filtered by the account holder key of the record shown.
-        reporte.SetDataSource(informe.infClienteDependiente(Val(TextBox3.Tag)))
+        reporte.SetDataSource(informe.infClienteDependiente(Val(TextBox3.Tag), tipo))
         Ver.MyCrystalReportViewer1.DisplayGroupTree = False
         Ver.MyCrystalReportViewer1.ReportSource = reporte
         Ver.WindowState = FormWindowState.Maximized
