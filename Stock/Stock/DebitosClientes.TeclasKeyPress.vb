@@ -420,12 +420,12 @@ Partial Public Class DebitosClientes
 
                    
                 End If
-                If getvalores.TotalImpuesto <> 0 Then
+                If getvalores.TotalGrabada <> 0 Then
                     TxtMoneda9.Text = getvalores.TotalGrabada
                     Dim importe7 As Decimal = TxtMoneda9.Text
                     importe7 = Math.Round(importe7, candecimales)
                     TxtMoneda9.TextoText(importe7)
-                    ' mIVA takes the dialog's table only in this branch, when TotalImpuesto is not
+                    ' mIVA takes the dialog's table only in this branch, when TotalGrabada is not
                     ' 0.
                     mIVA = getvalores.MagicIVATable
                 End If

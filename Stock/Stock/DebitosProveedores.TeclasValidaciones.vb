@@ -159,7 +159,7 @@ Partial Public Class DebitosProveedores
                 Else
                     TxtMoneda8.TextoSQL(0)
                 End If
-                If vv.TotalImpuesto <> 0 Then
+                If vv.TotalGrabada <> 0 Then
                     TxtMoneda9.Text = CType(vv.TotalGrabada, String)
                     Dim bas As Decimal = TxtMoneda9.Text
                     bas = Math.Round(bas, candecimales)

@@ -242,7 +242,7 @@ Namespace stock
                     Dim parametros As parametros
                     parametros = frg.ImporteTotal
                     ' TxtMoneda8 takes the tax figure only when the taxed total is non-zero.
-                    ' TxtMoneda9 and mIVA take theirs only when the tax figure is non-zero.
+                    ' TxtMoneda9 and mIVA take theirs only when the taxed total is non-zero.
                     If parametros.TotalGrabada <> 0 Then
                         TxtMoneda8.Text = parametros.TotalImpuesto
                         Dim importeformateado As Decimal = TxtMoneda8.Text
@@ -251,7 +251,7 @@ Namespace stock
                         importeformateado = Decimal.Round(importeformateado, candecimales)
                         TxtMoneda8.TextoText(importeformateado)
                     End If
-                    If parametros.TotalImpuesto <> 0 Then
+                    If parametros.TotalGrabada <> 0 Then
                         TxtMoneda9.Text = parametros.TotalGrabada
                         Dim importeformateado As Decimal = TxtMoneda9.Text
                         importeformateado = Decimal.Round(importeformateado, candecimales)
