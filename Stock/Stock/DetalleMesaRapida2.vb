@@ -128,8 +128,8 @@ Partial Public Class DetalleMesaRapida2
         TxtMoneda6.Text = "" 'Total
         filaPendiente = Nothing
     End Sub
-    ' The line added when the quantity was validated is added again with the price or discount
-    ' entered afterwards, as it was first added: costs already converted, amount box empty.
+    ' The line added when the quantity was validated is added again with the quantity, price or
+    ' discount entered afterwards, as it was first added: costs already converted, amount box empty.
     Private Sub ActualizarFilaPendiente()
         If filaPendiente Is Nothing OrElse filaPendiente.RowState = DataRowState.Detached Then Exit Sub
         dtDetalle.Rows.Remove(filaPendiente)
@@ -717,7 +717,7 @@ Partial Public Class DetalleMesaRapida2
         End If
         Dim Precio As Decimal
         Precio = CDec(TxtMoneda4.Text)
-        MakeDataSet()
+        If filaPendiente Is Nothing Then MakeDataSet() Else ActualizarFilaPendiente()
     End Sub
     Private Sub TxtMoneda4_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtMoneda4.KeyPress
         Dim KeyAscii As Short = Microsoft.VisualBasic.Asc(e.KeyChar)

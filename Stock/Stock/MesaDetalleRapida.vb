@@ -783,8 +783,8 @@ Partial Public Class MesaDetalleRapida
         filaPendiente = Nothing
 
     End Sub
-    ' The line added when the quantity was validated is added again with the price or discount
-    ' entered afterwards, as it was first added: costs already converted, amount box empty.
+    ' The line added when the quantity was validated is added again with the quantity, price or
+    ' discount entered afterwards, as it was first added: costs already converted, amount box empty.
     Private Sub ActualizarFilaPendiente()
         If filaPendiente Is Nothing OrElse filaPendiente.RowState = DataRowState.Detached Then Exit Sub
         dtDetalle.Rows.Remove(filaPendiente)
@@ -918,7 +918,7 @@ Partial Public Class MesaDetalleRapida
             Else
                 Dim precio As Decimal
                 precio = CDec(TxtMoneda4.Text)
-                MakeDataSet(0, 0, False)
+                If filaPendiente Is Nothing Then MakeDataSet(0, 0, False) Else ActualizarFilaPendiente()
             End If
         End If
     End Sub
