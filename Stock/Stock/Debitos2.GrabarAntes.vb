@@ -252,7 +252,8 @@ Partial Public Class Debitos2
         '-------------------------------------------
         If cmdGrabar.Text = "&Grabar" Then
 
-            ' TextBox1 holds the CODVENTA. A value of 0 is treated as nothing having been written.
+            ' The insert returns the new CODVENTA into TextBox1. A value of 0 means nothing was written.
+            TextBox1.Text = sentVentas.insertar(TextBox6.Tag, UsuarioVenta, Stock.Principal.EmpCodigo, txtNumSucursal.Tag, TextBox2.Tag, TextBox3.Tag, TextBox4.Text, TextBox5.Text, TxtMoneda1.TxtMonedaBase, TxtMoneda2.TxtMonedaBase, TxtMoneda7.Tag, TxtMoneda8.Tag, TxtMoneda11.Tag, TxtMoneda10.TxtMonedaBase, 0, TextBox7.Tag, Estado, TextBox11.Text, detVentas, detCobranza, TextBox13.Text, Stock.Principal.IpMaquina, tipoprecio, TextBox18.Text, Stock.Principal.IpMaquina2, codcompro, TxtMoneda27.TxtMonedaBase, TextBox29.Tag, TextBox20.Tag, TextBox24.Tag, TextBox21.Tag, TextBox23.Tag, txtNumSucursal.Text, promediocomision, numSucursalPertenece, Stock.Principal.NroTimbrado, Val(lblPedido.Tag), vuelto, dtFormaCobro, dtCheque, dtTarjeta, dtNotaCredito, Stock.Principal.CodCobrador, StockNegativo, Timbrado:=TextBox45.Text, IVA_VENTAS:=Stock.Principal.IVA_VENTAS, IRE_VENTAS:=Stock.Principal.IRE_VENTAS, IRP_RSP_VENTAS:=Stock.Principal.IRP_RSP_VENTAS, NOIMPUTA_VENTAS:=Stock.Principal.NOIMPUTA_VENTAS, codPedido:="0", codpresupuesto:=0, entregado:=0, cuotas:="0")
             If TextBox1.Text = 0 Then
                 Mensaje("El registro no se ha grabado, vuelva a intentarlo")
                 Exit Sub

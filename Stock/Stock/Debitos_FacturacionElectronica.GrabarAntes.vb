@@ -236,14 +236,14 @@ Partial Public Class Debitos_FacturacionElectronica
             End If
 
 
-            ' promediocomision is computed here so the value passed to Modificar below is current.
+            ' promediocomision is computed here so the value passed to insertar or Modificar below is current.
             If TxtMoneda27.Text.Length > 0 Then
                 descuentaPrecioNeto()
             End If
             CalculaPromedioComision()
             If Me.cmdGrabar.Text = "&Grabar" Then
-                ' In this mode the record already exists and TextBox1 holds its code; 0 means none
-                ' was created.
+                ' The insert returns the new record's code into TextBox1; 0 means none was created.
+                .TextBox1.Text = sentVentas.insertar(.TextBox6.Tag, UsuarioVenta, EmpCodigo, .txtNumSucursal.Tag, .txtCliente.Tag, .txtTipoComprobante.Tag, .TextBox4.Text, .TextBox5.Text, .TxtMoneda1.TxtMonedaBase, .TxtMoneda2.TxtMonedaBase, .TxtMoneda7.Tag, .TxtMoneda8.Tag, .TxtMoneda11.Tag, .TxtMoneda10.TxtMonedaBase, 0, .TextBox7.Tag, Estado, .TextBox11.Text, detVentas, detCobranza, .TextBox13.Text, IpMaquina, tipoprecio, .TextBox18.Text, IpMaquina2, codcompro, .TxtMoneda27.TxtMonedaBase, .TextBox29.Tag, .TextBox20.Tag, .TextBox24.Tag, .TextBox21.Tag, .TextBox23.Tag, .txtNumSucursal.Text, promediocomision, numSucursalPertenece, NroTimbrado, Val(.lblPedido.Tag), vuelto, dtFormaCobro, dtCheque, dtTarjeta, dtNotaCredito, CodCobrador, StockNegativo, Timbrado:=.txtTimbrado.Text, IVA_VENTAS:=IVA_VENTAS, IRE_VENTAS:=IRE_VENTAS, IRP_RSP_VENTAS:=IRP_RSP_VENTAS, NOIMPUTA_VENTAS:=NOIMPUTA_VENTAS, codPedido:="0", codpresupuesto:=0, entregado:=0, cuotas:="0")
                 If .TextBox1.Text = 0 Then
                     Mensaje("El registro no se ha grabado, vuelva a intentarlo")
                     Exit Sub
