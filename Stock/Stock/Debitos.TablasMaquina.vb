@@ -188,12 +188,14 @@ Partial Public Class Debitos
             EstadoDetalle2 = 0
         Else
             ' The new line number comes from dtMaquina's row count, e.g. 3 rows gives Lin 4, and
-            ' dtMaq is then written at index 3. So dtMaq must already hold at least that many
-            ' rows. cont is still 0 here, so the values come from grid row 0.
+            ' the values go to a row added at the end of dtMaq. cont is still 0 here, so the
+            ' values come from grid row 0.
             Dim nLin As Integer = dtMaquina.Rows.Count + 1
             Dim drGrilla As DataRow = dtMaquina.NewRow
             drGrilla("Lin") = nLin
             dtMaquina.Rows.Add(drGrilla)
+            dtMaq.Rows.Add(dtMaq.NewRow())
+            nLin = dtMaq.Rows.Count
 
             dtMaq.Rows(nLin - 1).Item("Nro") = dgMaquina.Item(0, cont).Value
             dtMaq.Rows(nLin - 1).Item("Cod") = dgMaquina.Item(1, cont).Value

@@ -392,15 +392,16 @@ Partial Public Class Debitos2
             Dim Renglon_2 As DataRow
 
             ' The new line number is one past the current row count of dtMaquina. For example, 4
-            ' existing rows give Lin = 5, and the write below goes to dtMaq row index 4.
+            ' existing rows give Lin = 5.
             Dim Linea_22 As Integer = dtMaquina.Rows.Count + 1
 
             Renglon_2 = dtMaquina.NewRow()
             Renglon_2.Item("Lin") = Linea_22
             dtMaquina.Rows.Add(Renglon_2)
+            dtMaq.Rows.Add(dtMaq.NewRow())
+            Linea_22 = dtMaq.Rows.Count
 
-            ' The values are written to dtMaq at the new line's index, so dtMaq must already have
-            ' at least Linea_22 rows or the indexer throws.
+            ' The values are written to the row just added at the end of dtMaq.
             dtMaq.Rows(Linea_22 - 1).Item("Nro") = dgMaquina.Item(0, Fil).Value
             dtMaq.Rows(Linea_22 - 1).Item("Cod") = dgMaquina.Item(1, Fil).Value
             dtMaq.Rows(Linea_22 - 1).Item("ACT") = dgMaquina.Item(2, Fil).Value
