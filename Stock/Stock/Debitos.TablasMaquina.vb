@@ -157,30 +157,30 @@ Partial Public Class Debitos
             dtMaq.Rows(Linea_2 - 1).Item("CAN") = dgMaquina.Item(4, cont).Value
 
             dtMaq.Rows(Linea_2 - 1).Item("Real") = dgMaquina.Item(5, cont).Value
-            ' The column names differ only by trailing spaces: none for the first group, one for
+            ' The column names differ only by trailing ChrW(160): none for the first group, one for
             ' the second, and so on up to seven for the last. Trimming or retyping a name sends
             ' the value to another group's column or to one that does not exist.
-            dtMaq.Rows(Linea_2 - 1).Item("ACT ") = dgMaquina.Item(6, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("ANT ") = dgMaquina.Item(7, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("CAN ") = dgMaquina.Item(8, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("ACT  ") = dgMaquina.Item(9, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("ANT  ") = dgMaquina.Item(10, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("CAN  ") = dgMaquina.Item(11, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("ACT   ") = dgMaquina.Item(12, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("ANT   ") = dgMaquina.Item(13, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("CAN   ") = dgMaquina.Item(14, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("ACT    ") = dgMaquina.Item(15, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("ANT    ") = dgMaquina.Item(16, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("CAN    ") = dgMaquina.Item(17, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("ACT     ") = dgMaquina.Item(18, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("ANT     ") = dgMaquina.Item(19, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("CAN     ") = dgMaquina.Item(20, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("ACT      ") = dgMaquina.Item(21, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("ANT      ") = dgMaquina.Item(22, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("CAN      ") = dgMaquina.Item(23, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("ACT       ") = dgMaquina.Item(24, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("ANT       ") = dgMaquina.Item(25, cont).Value
-            dtMaq.Rows(Linea_2 - 1).Item("CAN       ") = dgMaquina.Item(26, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("ACT" & ChrW(160)) = dgMaquina.Item(6, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("ANT" & ChrW(160)) = dgMaquina.Item(7, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("CAN" & ChrW(160)) = dgMaquina.Item(8, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("ACT" & ChrW(160) & ChrW(160)) = dgMaquina.Item(9, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("ANT" & ChrW(160) & ChrW(160)) = dgMaquina.Item(10, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("CAN" & ChrW(160) & ChrW(160)) = dgMaquina.Item(11, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("ACT" & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(12, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("ANT" & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(13, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("CAN" & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(14, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("ACT" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(15, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("ANT" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(16, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("CAN" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(17, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("ACT" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(18, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("ANT" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(19, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("CAN" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(20, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("ACT" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(21, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("ANT" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(22, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("CAN" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(23, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("ACT" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(24, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("ANT" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(25, cont).Value
+            dtMaq.Rows(Linea_2 - 1).Item("CAN" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(26, cont).Value
 
             ' Both are reset so the next call searches afresh. Left at 2, the outer loop would
             ' stop on its first pass and the same row would be written again.
@@ -204,27 +204,27 @@ Partial Public Class Debitos
             dtMaq.Rows(nLin - 1).Item("CAN") = dgMaquina.Item(4, cont).Value
 
             dtMaq.Rows(nLin - 1).Item("Real") = dgMaquina.Item(5, cont).Value
-            dtMaq.Rows(nLin - 1).Item("ACT ") = dgMaquina.Item(6, cont).Value
-            dtMaq.Rows(nLin - 1).Item("ANT ") = dgMaquina.Item(7, cont).Value
-            dtMaq.Rows(nLin - 1).Item("CAN ") = dgMaquina.Item(8, cont).Value
-            dtMaq.Rows(nLin - 1).Item("ACT  ") = dgMaquina.Item(9, cont).Value
-            dtMaq.Rows(nLin - 1).Item("ANT  ") = dgMaquina.Item(10, cont).Value
-            dtMaq.Rows(nLin - 1).Item("CAN  ") = dgMaquina.Item(11, cont).Value
-            dtMaq.Rows(nLin - 1).Item("ACT   ") = dgMaquina.Item(12, cont).Value
-            dtMaq.Rows(nLin - 1).Item("ANT   ") = dgMaquina.Item(13, cont).Value
-            dtMaq.Rows(nLin - 1).Item("CAN   ") = dgMaquina.Item(14, cont).Value
-            dtMaq.Rows(nLin - 1).Item("ACT    ") = dgMaquina.Item(15, cont).Value
-            dtMaq.Rows(nLin - 1).Item("ANT    ") = dgMaquina.Item(16, cont).Value
-            dtMaq.Rows(nLin - 1).Item("CAN    ") = dgMaquina.Item(17, cont).Value
-            dtMaq.Rows(nLin - 1).Item("ACT     ") = dgMaquina.Item(18, cont).Value
-            dtMaq.Rows(nLin - 1).Item("ANT     ") = dgMaquina.Item(19, cont).Value
-            dtMaq.Rows(nLin - 1).Item("CAN     ") = dgMaquina.Item(20, cont).Value
-            dtMaq.Rows(nLin - 1).Item("ACT      ") = dgMaquina.Item(21, cont).Value
-            dtMaq.Rows(nLin - 1).Item("ANT      ") = dgMaquina.Item(22, cont).Value
-            dtMaq.Rows(nLin - 1).Item("CAN      ") = dgMaquina.Item(23, cont).Value
-            dtMaq.Rows(nLin - 1).Item("ACT       ") = dgMaquina.Item(24, cont).Value
-            dtMaq.Rows(nLin - 1).Item("ANT       ") = dgMaquina.Item(25, cont).Value
-            dtMaq.Rows(nLin - 1).Item("CAN       ") = dgMaquina.Item(26, cont).Value
+            dtMaq.Rows(nLin - 1).Item("ACT" & ChrW(160)) = dgMaquina.Item(6, cont).Value
+            dtMaq.Rows(nLin - 1).Item("ANT" & ChrW(160)) = dgMaquina.Item(7, cont).Value
+            dtMaq.Rows(nLin - 1).Item("CAN" & ChrW(160)) = dgMaquina.Item(8, cont).Value
+            dtMaq.Rows(nLin - 1).Item("ACT" & ChrW(160) & ChrW(160)) = dgMaquina.Item(9, cont).Value
+            dtMaq.Rows(nLin - 1).Item("ANT" & ChrW(160) & ChrW(160)) = dgMaquina.Item(10, cont).Value
+            dtMaq.Rows(nLin - 1).Item("CAN" & ChrW(160) & ChrW(160)) = dgMaquina.Item(11, cont).Value
+            dtMaq.Rows(nLin - 1).Item("ACT" & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(12, cont).Value
+            dtMaq.Rows(nLin - 1).Item("ANT" & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(13, cont).Value
+            dtMaq.Rows(nLin - 1).Item("CAN" & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(14, cont).Value
+            dtMaq.Rows(nLin - 1).Item("ACT" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(15, cont).Value
+            dtMaq.Rows(nLin - 1).Item("ANT" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(16, cont).Value
+            dtMaq.Rows(nLin - 1).Item("CAN" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(17, cont).Value
+            dtMaq.Rows(nLin - 1).Item("ACT" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(18, cont).Value
+            dtMaq.Rows(nLin - 1).Item("ANT" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(19, cont).Value
+            dtMaq.Rows(nLin - 1).Item("CAN" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(20, cont).Value
+            dtMaq.Rows(nLin - 1).Item("ACT" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(21, cont).Value
+            dtMaq.Rows(nLin - 1).Item("ANT" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(22, cont).Value
+            dtMaq.Rows(nLin - 1).Item("CAN" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(23, cont).Value
+            dtMaq.Rows(nLin - 1).Item("ACT" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(24, cont).Value
+            dtMaq.Rows(nLin - 1).Item("ANT" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(25, cont).Value
+            dtMaq.Rows(nLin - 1).Item("CAN" & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160) & ChrW(160)) = dgMaquina.Item(26, cont).Value
         End If
 
     End Function
