@@ -509,7 +509,7 @@ Partial Public Class ComparatVenta
     ''' </summary>
     Private Sub AsignarDataBindsBuscar(ByVal parametro As Long)
         LimpiarDatabinds()
-        TextBox1.DataBindings.Add(New Binding("Tag", dtCodigo, "CODCOMPARATIVO"))
+        TextBox1.Tag = parametro
 
         dtDescripcion.Clear()
         dtDescripcion = SentComparativo.DsRecorrerDescripcion(parametro)
