@@ -814,7 +814,7 @@ Partial Public Class CuentasCaja
         ElseIf TextBox8.Text.Trim = "" Then
             Mensaje("No se ha cargado una Cuenta Contable")
             TextBox8.Focus()
-        ElseIf TextBox5.Text.Trim = "" Then
+        ElseIf TextBox5.Text.Trim = "" OrElse Val(TextBox5.Tag) = 0 Then
             Mensaje("Ingrese una Forma de Cobro")
             TextBox5.Focus()
         Else
