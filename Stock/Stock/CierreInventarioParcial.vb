@@ -232,7 +232,7 @@ Partial Public Class CierreInventarioParcial
         If Tecla = 42 Then
             MdBuscador.Buscar_Tabla_Ultimo("SUCURSAL", "DESSUCURSAL", "CODSUCURSAL", "NUMSUCURSAL", "Buscar Sucursal", "", "", "", "", "", "", "", "", "", "", "")
 
-            If campo_clave_tablas <> "0" Then
+            If MdBuscador.Campo_clave_tablas <> "0" Then
                 TextBox2.Text = MdBuscador.Campo_numero_tablas
                 Label5.Text = MdBuscador.Campo_descripcion_tablas
             End If
@@ -418,7 +418,7 @@ Partial Public Class CierreInventarioParcial
         If Tecla = 42 Then
             MdBuscador.Buscar_Tabla_Ultimo("FAMILIA", "DESFAMILIA", "CODFAMILIA", "NUMFAMILIA", "Buscar Familia", "", "", "", "", "", "", "", "", "", "", "")
 
-            If campo_clave_tablas <> "0" Then
+            If MdBuscador.Campo_clave_tablas <> "0" Then
                 TextBox7.Text = MdBuscador.Campo_numero_tablas
                 Label19.Text = MdBuscador.Campo_descripcion_tablas
             End If
@@ -445,7 +445,7 @@ Partial Public Class CierreInventarioParcial
         If Tecla = 42 Then
             MdBuscador.Buscar_Tabla_Ultimo("FAMILIA", "DESFAMILIA", "CODFAMILIA", "NUMFAMILIA", "Buscar Familia", "", "", "", "", "", "", "", "", "", "", "")
 
-            If campo_clave_tablas <> "0" Then
+            If MdBuscador.Campo_clave_tablas <> "0" Then
                 TextBox8.Text = MdBuscador.Campo_numero_tablas
                 Label20.Text = MdBuscador.Campo_descripcion_tablas
             End If
@@ -472,7 +472,7 @@ Partial Public Class CierreInventarioParcial
         If Tecla = 42 Then
             MdBuscador.Buscar_Tabla_Ultimo("LINEA", "DESLINEA", "CODLINEA", "NUMLINEA", "Buscar Linea", "", "", "", "", "", "", "", "", "", "", "")
 
-            If campo_clave_tablas <> "0" Then
+            If MdBuscador.Campo_clave_tablas <> "0" Then
                 TextBox9.Text = MdBuscador.Campo_numero_tablas
                 Label21.Text = MdBuscador.Campo_descripcion_tablas
             End If
@@ -514,7 +514,7 @@ Partial Public Class CierreInventarioParcial
         If Tecla = 42 Then
             MdBuscador.Buscar_Tabla_Ultimo("LINEA", "DESLINEA", "CODLINEA", "NUMLINEA", "Buscar Linea", "", "", "", "", "", "", "", "", "", "", "")
 
-            If campo_clave_tablas <> "0" Then
+            If MdBuscador.Campo_clave_tablas <> "0" Then
                 TextBox10.Text = MdBuscador.Campo_numero_tablas
                 Label22.Text = MdBuscador.Campo_descripcion_tablas
             End If
@@ -545,7 +545,7 @@ Partial Public Class CierreInventarioParcial
         If Tecla = 42 Then
             MdBuscador.Buscar_Tabla_Ultimo("RUBRO", "DESRUBRO", "CODRUBRO", "NUMRUBRO", "Buscar Rubro", "", "", "", "", "", "", "", "", "", "", "")
 
-            If campo_clave_tablas <> "0" Then
+            If MdBuscador.Campo_clave_tablas <> "0" Then
                 TextBox11.Text = MdBuscador.Campo_numero_tablas
                 Label25.Text = MdBuscador.Campo_descripcion_tablas
             End If
@@ -578,7 +578,7 @@ Partial Public Class CierreInventarioParcial
         If Tecla = 42 Then
             MdBuscador.Buscar_Tabla_Ultimo("RUBRO", "DESRUBRO", "CODRUBRO", "NUMRUBRO", "Buscar Rubro", "", "", "", "", "", "", "", "", "", "", "")
 
-            If campo_clave_tablas <> "0" Then
+            If MdBuscador.Campo_clave_tablas <> "0" Then
                 TextBox12.Text = MdBuscador.Campo_numero_tablas
                 Label27.Text = MdBuscador.Campo_descripcion_tablas
             End If

@@ -286,7 +286,7 @@ Partial Public Class CierreInventarioParcial_Ajuste
 
         If KeyAscii = 42 Then
             MdBuscador.Buscar_Tabla_Ultimo("SUCURSAL", "DESSUCURSAL", "CODSUCURSAL", "NUMSUCURSAL", "Buscar Sucursal", "", "", "", "", "", "", "", "", "", "", "")
-            If campo_clave_tablas <> "0" Then
+            If MdBuscador.Campo_clave_tablas <> "0" Then
                 Me.TextBox2.Text = MdBuscador.Campo_numero_tablas
                 Me.Label5.Text = MdBuscador.Campo_descripcion_tablas
             End If
@@ -531,7 +531,7 @@ Partial Public Class CierreInventarioParcial_Ajuste
 
         If KeyAscii = 42 Then
             MdBuscador.Buscar_Tabla_Ultimo("FAMILIA", "DESFAMILIA", "CODFAMILIA", "NUMFAMILIA", "Buscar Familia", "", "", "", "", "", "", "", "", "", "", "")
-            If campo_clave_tablas <> "0" Then
+            If MdBuscador.Campo_clave_tablas <> "0" Then
                 Me.TextBox7.Text = MdBuscador.Campo_numero_tablas
                 Me.Label19.Text = MdBuscador.Campo_descripcion_tablas
             End If
@@ -566,7 +566,7 @@ Partial Public Class CierreInventarioParcial_Ajuste
 
         If KeyAscii = 42 Then
             MdBuscador.Buscar_Tabla_Ultimo("FAMILIA", "DESFAMILIA", "CODFAMILIA", "NUMFAMILIA", "Buscar Familia", "", "", "", "", "", "", "", "", "", "", "")
-            If campo_clave_tablas <> "0" Then
+            If MdBuscador.Campo_clave_tablas <> "0" Then
                 Me.TextBox8.Text = MdBuscador.Campo_numero_tablas
                 Me.Label20.Text = MdBuscador.Campo_descripcion_tablas
             End If
@@ -600,7 +600,7 @@ Partial Public Class CierreInventarioParcial_Ajuste
 
         If KeyAscii = 42 Then
             MdBuscador.Buscar_Tabla_Ultimo("LINEA", "DESLINEA", "CODLINEA", "NUMLINEA", "Buscar Linea", "", "", "", "", "", "", "", "", "", "", "")
-            If campo_clave_tablas <> "0" Then
+            If MdBuscador.Campo_clave_tablas <> "0" Then
                 Me.TextBox9.Text = MdBuscador.Campo_numero_tablas
                 Me.Label21.Text = MdBuscador.Campo_descripcion_tablas
             End If
@@ -655,7 +655,7 @@ Partial Public Class CierreInventarioParcial_Ajuste
 
         If KeyAscii = 42 Then
             MdBuscador.Buscar_Tabla_Ultimo("LINEA", "DESLINEA", "CODLINEA", "NUMLINEA", "Buscar Linea", "", "", "", "", "", "", "", "", "", "", "")
-            If campo_clave_tablas <> "0" Then
+            If MdBuscador.Campo_clave_tablas <> "0" Then
                 Me.TextBox10.Text = MdBuscador.Campo_numero_tablas
                 Me.Label22.Text = MdBuscador.Campo_descripcion_tablas
             End If
@@ -693,7 +693,7 @@ Partial Public Class CierreInventarioParcial_Ajuste
         End If
         If KeyAscii = 42 Then
             MdBuscador.Buscar_Tabla_Ultimo("RUBRO", "DESRUBRO", "CODRUBRO", "NUMRUBRO", "Buscar Rubro", "", "", "", "", "", "", "", "", "", "", "")
-            If campo_clave_tablas <> "0" Then
+            If MdBuscador.Campo_clave_tablas <> "0" Then
                 Me.TextBox11.Text = MdBuscador.Campo_numero_tablas
                 Me.Label25.Text = MdBuscador.Campo_descripcion_tablas
             End If
@@ -736,7 +736,7 @@ Partial Public Class CierreInventarioParcial_Ajuste
         End If
         If KeyAscii = 42 Then
             MdBuscador.Buscar_Tabla_Ultimo("RUBRO", "DESRUBRO", "CODRUBRO", "NUMRUBRO", "Buscar Rubro", "", "", "", "", "", "", "", "", "", "", "")
-            If campo_clave_tablas <> "0" Then
+            If MdBuscador.Campo_clave_tablas <> "0" Then
                 Me.TextBox12.Text = MdBuscador.Campo_numero_tablas
                 Me.Label27.Text = MdBuscador.Campo_descripcion_tablas
             End If

@@ -179,4 +179,16 @@ Public Class ProcesosTests
         End Using
     End Sub
 
+    ''' <summary>Cierre de Inventario Parcial: the branch lookup opened with * and closed with none chosen leaves the branch.</summary>
+    <Fact>
+    Public Sub CierreInventarioParcial_BuscarSucursalSinElegir_DejaLaSucursal()
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim c = CType(Sesion.Pulsar("ParcialToolStripMenuItem"), CierreInventarioParcial)
+            Dim sucursal = c.TextBox2.Text
+            Sesion.Cerrar(Sub() GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c.TextBox2, {New KeyPressEventArgs("*"c)}))
+            Assert.Equal(sucursal, c.TextBox2.Text)
+        End Using
+    End Sub
+
 End Class
