@@ -588,7 +588,7 @@ Partial Public Class DescuentoProducto
     Private Sub TxtMoneda1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtMoneda1.KeyPress
         Dim aceptados As Object
         Dim KeyAscii As Short = Asc(e.KeyChar)
-        aceptados = "abcdefghijklmnñopqrstuvwxyzABCDEFGHIJKLMNÑOPQRSTUVWXYZáéíóúÁÉÍÓÚ/&#@0123456789" & Chr(8) & Chr(13) & " "
+        aceptados = "abcdefghijklmnñopqrstuvwxyzABCDEFGHIJKLMNÑOPQRSTUVWXYZáéíóúÁÉÍÓÚ/&#@0123456789.," & Chr(8) & Chr(13) & " "
         If InStr(aceptados, Chr(KeyAscii)) = 0 Then
             KeyAscii = 0
         Else

@@ -265,6 +265,18 @@ Public Class ArchivosTests
         descuento.Close()
     End Sub
 
+    ''' <summary>A decimal comma typed in the percentage box is taken.</summary>
+    <Fact>
+    Public Sub DescuentoProducto_PorcentajeConDecimales_TomaLaComa()
+        Sesion.Abrir()
+        Dim descuento = CType(Sesion.Pulsar("DescuentoToolStripMenuItem"), DescuentoProducto)
+        Pulsar(descuento.cmdNuevo)
+        Dim coma As New KeyPressEventArgs(","c)
+        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(descuento.TxtMoneda1, {coma})
+        Assert.False(coma.Handled)
+        descuento.Close()
+    End Sub
+
     <Fact>
     Public Sub PrioridadDePrecios_DesdeElMenu_GrabaLaPrioridadConSuOrden()
         Sesion.Abrir()
