@@ -369,7 +369,7 @@ Partial Public Class CompraCOPIAconretencion
         ' Linea_6 is one-based, so the row index is Linea_6 - 1.
         TextBox5.Tag = detFormaPago.Rows((Linea_6 - 1)).Item("CODTIPOPAGO")
         TextBox5.Text = detFormaPago.Rows((Linea_6 - 1)).Item("NUMTIPOPAGO")
-        Label60.Text = detFormaPago.Rows((Linea_6 - 1)).Item("DESTIPOPAGO")
+        Label60.Text = funcion.Descripcion_Tabla("DESTIPOPAGO", "TIPOPAGO", "CODTIPOPAGO", TextBox5.Tag, EmpCodigo)
         TxtMoneda32.Text = detFormaPago.Rows((Linea_6 - 1)).Item("IMPORTE")
 
         NumCaja = detFormaPago.Rows((Linea_6 - 1)).Item("NUMCAJA")

@@ -499,7 +499,7 @@ Partial Public Class ComprasFormaPago
         ' linea_6 is 1-based, hence the - 1.
         TextBox5.Tag = detFormaPago.Rows(linea_6 - 1)("CODTIPOPAGO")
         TextBox5.Text = detFormaPago.Rows(linea_6 - 1)("NUMTIPOPAGO")
-        Label60.Text = detFormaPago.Rows(linea_6 - 1)("DESTIPOPAGO")
+        Label60.Text = funcion.Descripcion_Tabla("DESTIPOPAGO", "TIPOPAGO", "CODTIPOPAGO", TextBox5.Tag, EmpCodigo)
 
         TxtMoneda32.Text = detFormaPago.Rows(linea_6 - 1)("IMPORTE")
         TextBox1.Tag = detFormaPago.Rows(linea_6 - 1)("NUMCAJA")
