@@ -204,10 +204,9 @@ Partial Public Class DevolucionFE
         End If
     End Sub
     Private Sub Fecha1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Fecha1.Validated
-        Dim Vig As Object
         Mensaje(Fecha1.Mensaje, WinPopup1)
         If Not cmdGrabar.Enabled = True Then Exit Sub
-        If CDate(Fecha1.Text) > CDate(Vig) And Vig <> "" Then
+        If Vig <> "" AndAlso CDate(Fecha1.Text) > CDate(Vig) Then
             MsgBox("La fecha de validez del Numero de Timbrado ha pasado su fecha de validez, " & vbCrLf &
                    " favor verificar el mismo", MsgBoxStyle.Critical, "ATENCIÓN")
             Fecha1.Focus()

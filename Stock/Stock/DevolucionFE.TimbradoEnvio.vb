@@ -153,7 +153,7 @@ Partial Public Class DevolucionFE
                 hasta = dt.Rows(0)("RANGO2")
                 txtTimbrado.Text = CStr(dt.Rows(0)("NROTIMBRADO"))
                 txtTimbrado.ReadOnly = True
-                fecha = dt.Rows(0)("HASTAVALIDEZ")
+                Vig = dt.Rows(0)("HASTAVALIDEZ")
                 Serie = CStr(dt.Rows(0)("SERIE"))
                 InicioValidezTimbrado = CStr(dt.Rows(0)("InicioValidezTimbrado"))
                 ip = dt.Rows(0)("IP")

@@ -31,6 +31,7 @@ Partial Public Class DevolucionFE
     Dim ClienteExento As Integer = 0
     Dim txtPrecio As New TxtMoneda.TxtMoneda
     Dim InicioValidezTimbrado As String = ""
+    Dim Vig As Object = ""
     Dim Serie As String = ""
 
 #Region " Windows Form Designer generated code "

@@ -304,6 +304,29 @@ Public Class DocumentosElectronicosTests
         End Using
     End Sub
 
+    ''' <summary>Devolucion de Venta dated after the validity of the NCE stamp warns that the stamp has expired.</summary>
+    <Fact>
+    Public Sub LaDevolucion_ConElTimbradoVencido_Avisa()
+        Valor("UPDATE DETPC SET VALIDEZ = DATEADD(DAY, -1, @HOY) WHERE CODCOMPROBANTE = 41")
+        Try
+            Using New Cultura("es-PY")
+                Dim textos As List(Of String) = Nothing
+                Sesion.Abrir()
+                Sesion.Pulsar("DevolucionDeVentaToolStripMenuItem",
+                              Sub(f) textos = Respondiendo(Sub()
+                                                               Dim d = CType(f, DevolucionFE)
+                                                               Escribir(d.TextBox3, "NCE")
+                                                               Escribir(d.txtSucursalCob, "1")
+                                                               Escribir(d.Fecha1, Today.ToShortDateString)
+                                                           End Sub, f))
+                Principal.MDI.Dispose()
+                Assert.Contains(textos, Function(t) t.Contains("Timbrado ha pasado su fecha de validez"))
+            End Using
+        Finally
+            Valor("UPDATE DETPC SET VALIDEZ = NULL WHERE CODCOMPROBANTE = 41")
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Ventas' Correo on the approved sale, brought back with Último: the invoice (its PDF and signed
     ''' XML) is mailed to the customer through the mail settings that the start loads, with no box.
