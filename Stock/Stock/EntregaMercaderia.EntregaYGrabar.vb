@@ -198,7 +198,7 @@ Partial Public Class EntregaMercaderia
 
         End If
 
-        If sentFuncion.Validar_NumCodigo("NUMENTREGA", "VENTASENTREGA", "RTRIM(NUMENTREGA) = '" & numero & "'  AND CODSUCURSAL = " & SucCodigo & "  AND CODEMPRESA = ", EmpCodigo) = False Then
+        If sentFuncion.Validar_NumCodigo("NUMENTREGA", "VENTASENTREGA", "RTRIM(NUMENTREGA) = '" & numero & "'  AND CODSUCURSAL = " & SucCodigo & "  AND CODEMPRESA = ", EmpCodigo) = True Then
             Mensaje("El número de entrega ya existe")
             Cancelar()
             Exit Sub
