@@ -437,7 +437,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
 
     Private Sub PrintReport(ByVal printerName As String)
         Dim margins As CrystalDecisions.Shared.PageMargins
-        Dim rptinformeimprimir As Object
+        Dim rptinformeimprimir As Object = New ImpTransferenciaAuto
         margins = rptinformeimprimir.PrintOptions.PageMargins
         With margins
             .bottomMargin = 350

@@ -202,7 +202,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
     End Sub
     Private Sub PrintReport(ByVal printerName As String)
         Dim pagemargins As CrystalDecisions.Shared.PageMargins
-        Dim myReport As Object
+        Dim myReport As Object = New ImpTransferenciaAuto
         pagemargins = myReport.PrintOptions.PageMargins
         ' Crystal Reports page margins are in twips (1/1440 inch), so 350 is about 0.24 inch,
         ' roughly 6 mm, on each side.

@@ -207,7 +207,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
         Dim path As String 'variable que contendra la ruta donde se encuentra
         Dim sist As Funcion.Sistema = New Funcion.Sistema
         Dim sentinf As SentInformes.Informes = New SentInformes.Informes
-        Dim objInforme
+        Dim objInforme As Object = New Reportes.impNotaRemisionActual
 
         For j As Integer = 1 To 3 Step 1
 

@@ -340,7 +340,7 @@ Partial Public Class EntregaMercaderiaRemisionCOPIA22
 
         Dim X As Integer
 
-        Dim v As Object = Nothing
+        Dim v As Object = New Reportes.impNotaRemisionActual
 
         For X = 1 To 3
             sFile = myReport.AppPath(False)
