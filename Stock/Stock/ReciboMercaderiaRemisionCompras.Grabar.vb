@@ -379,7 +379,7 @@ Partial Public Class ReciboMercaderiaRemisionCompras
     End Sub
     Private Sub PrintReport(ByVal printerName As String)
         Dim myMargins As CrystalDecisions.Shared.PageMargins
-        Dim reportetipo As Object
+        Dim reportetipo As Object = New ImpTransferenciaAuto
         myMargins = reportetipo.PrintOptions.PageMargins
         With myMargins
             .bottomMargin = 350

@@ -392,7 +392,7 @@ pasoprueba:
         Dim appath As String
         Dim sist As New Funcion.Sistema()
         Dim miInformes As New SentInformes.Informes
-        Dim imp03 As Object
+        Dim imp03 As Object = New impNotaRemisionActual
 
         For c As Integer = 1 To 3
 
