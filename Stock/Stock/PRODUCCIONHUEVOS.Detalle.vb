@@ -352,12 +352,12 @@ Partial Public Class PRODUCCIONHUEVOS
                 cont5 = dtDetalle.Rows.Count - 1
                 cont = 0
                 Do While cont <= cont5
-                    ' Rows whose lookup in PRODUCCIONCONFIGHUEVOS returns more than zero add to
-                    ' TxtMoneda10; all others add to TxtMoneda9.
+                    ' Rows whose product is a discard product in PRODUCCIONCONFIGHUEVOS (the lookup
+                    ' returns more than zero) add to TxtMoneda9; all others add to TxtMoneda10.
                     If funcion.Descripcion_Tabla("CODDESCARTE", "PRODUCCIONCONFIGHUEVOS", "CODDESCARTE", dtDetalle.Rows(cont).Item("CODPRODUCTO"), EmpCodigo) > 0 Then
-                        huevos += CDec(dtDetalle.Rows(cont)("CANTIDAD"))
-                    Else
                         descarte += CDec(dtDetalle.Rows(cont)("CANTIDAD"))
+                    Else
+                        huevos += CDec(dtDetalle.Rows(cont)("CANTIDAD"))
                     End If
                     cont = cont + 1
                 Loop
