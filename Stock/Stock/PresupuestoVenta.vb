@@ -40,7 +40,7 @@ Partial Public Class PresupuestoVenta
         Dim impu As Decimal
         Dim Descuen As Decimal
 
-        Dim Costo_Prom As Decimal
+        Dim Costo_Prom As Decimal = sentFuncion.TraeImporte("COSTOPP", "PRODUCTOS", "CODIGOBARRA", TextBox9.Text, EmpCodigo)
 
         Dim vBruto As Decimal
         Dim vDescuento As Decimal
