@@ -568,7 +568,7 @@ Partial Public Class RutaVE
         End If
         Dim cantidadLineas As Integer = detClienteVendedor.Rows.Count
         For i = 1 To cantidadLineas
-            If detClienteVendedor.Rows(i - 1).Item("CodTipoVendedor") = TextBox7.Tag Then
+            If detClienteVendedor.Rows(i - 1).Item("CodCliente") = TextBox6.Tag Then
                 Mensaje("Ya existe este codigo en el detalle...!")
                 LimpiarVendedor()
                 TextBox6.Focus()
@@ -737,7 +737,7 @@ Partial Public Class RutaVE
             Dim i As Integer
             Dim cantidadLineas As Integer = detClienteVendedor.Rows.Count
             For i = 1 To cantidadLineas
-                If detClienteVendedor.Rows(i - 1).Item("CodCliente") = TextBox7.Tag Then
+                If detClienteVendedor.Rows(i - 1).Item("CodCliente") = TextBox6.Tag Then
                     Mensaje("Ya existe este Cliente en el detalle...!")
                     LimpiarVendedor()
                     TextBox6.Focus()
