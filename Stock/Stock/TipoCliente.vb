@@ -391,6 +391,7 @@ Partial Public Class TipoCliente
                 Me.cmdGrabar.Text = "&Grabar"
             Else
                 Mensaje("Registro no se ha modificado")
+                Me.cmdGrabar.Text = "&Grabar"
             End If
 
         End If
