@@ -374,7 +374,11 @@ Public Class TipoTransporte
                     Exit Sub
                 End If
                 Dim bin As Integer = sentTipoTransporte.Insertar(1, UsuCodigo, EmpCodigo, TextBox2.Text, TextBox3.Text)
-                Mensaje("Registro guardado correctamente")
+                If bin <> 0 Then
+                    Mensaje("Registro guardado correctamente")
+                Else
+                    Mensaje("Registro no se guardo")
+                End If
             End If
             If cmdgrabar.Text = "&Grabar Mod." And estado = 2 Then
                 If sentTipoTransporte.Modificar(TextBox1.Text, CInt(UsuCodigo), TextBox2.Text, TextBox3.Text) = True Then
@@ -382,6 +386,7 @@ Public Class TipoTransporte
                     cmdgrabar.Text = "&Grabar"
                 Else
                     Mensaje("Registro no se ha modificado")
+                    cmdgrabar.Text = "&Grabar"
                 End If
             End If
             'Inicializando valores
