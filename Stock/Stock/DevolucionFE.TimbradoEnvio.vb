@@ -112,7 +112,7 @@ Partial Public Class DevolucionFE
             txtSucursalCob.Text = txtSucursalCob.Text.ToUpper
             lblSucursalCob.Text = ""
             txtSucursalCob.Tag = funcion.Validar_Tabla("CODSUCURSALCOB", "SUCURSAL_COB", "NUMSUCURSALCOB", txtSucursalCob.Text, EmpCodigo)
-            Dim desde, hasta, fecha, ip, sucursal As Object
+            Dim desde, hasta, ip, sucursal As Object
             If txtSucursalCob.Tag = 0 Then
                 Mensaje("Codigo no existe...Verifique!!!")
             Else
