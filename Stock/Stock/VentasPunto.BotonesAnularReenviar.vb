@@ -15,19 +15,16 @@ Partial Public Class VentasPunto
         Await Anular2()
         'aqui estaba el origen del duplicado
     End Sub
-    Private Sub btnReenviarWebService_Click(sender As Object, e As EventArgs) Handles btnReenviarWebService.Click
+    Private Async Sub btnReenviarWebService_Click(sender As Object, e As EventArgs) Handles btnReenviarWebService.Click
         ' Only an APROBADO status, compared case-insensitively, lets the invoice go on; any other
         ' status shows the resend message.
         If sentFuncion.Descripcion_Tabla("ESTADOSET", "ventasde", "codventa = " & CLng(Val(TextBox1.Text)) & " -------", TextBox1.Text, Principal.EmpCodigo).ToUpper() = "APROBADO" Then
             Dim facturaElect As IDocumentoElectronico
             facturaElect = New VentaDE(CShort(Principal.EmpCodigo))
-            AddHandler facturaElect.ProcesarDE.DocumentoElectronicoAprobado,
-                Async Sub(cdc As String)
-                    ' An empty base URL means no shop service is configured, so nothing is sent.
-                    If APIShopping.APIShopping.baseUrl <> "" Then
-                        Await sentAPIShopping.EnviarAPIShopping(codVenta, "FACT")
-                    End If
-                End Sub
+            ' An empty base URL means no shop service is configured, so nothing is sent.
+            If APIShopping.APIShopping.baseUrl <> "" Then
+                Await sentAPIShopping.EnviarAPIShopping(TextBox1.Text, "FACT")
+            End If
         Else
             Mensaje("El comprobante aún no esta con un estado APROBADO, intente reenviarlo una vez que esté aprobado")
         End If

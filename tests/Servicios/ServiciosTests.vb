@@ -121,6 +121,23 @@ Public Class ServiciosTests
         Assert.Equal("ANULADO", CStr(Guardado("tienda", "FACT-9401.json")("estado")))
     End Function
 
+    ''' <summary>The point-of-sale screen's resend button sends the shown invoice, approved, to the shop.</summary>
+    <Fact>
+    Public Sub Tienda_ElPuntoDeVentaReenviaLaFacturaAprobada()
+        Valor("INSERT INTO VENTASDE (CODVENTA, CDC, ESTADOSET) VALUES (9402, '01800005198001001000012422024031510000000016', 'Aprobado')")
+        APIShopping.APIShopping.baseUrl = servicios.Direccion & "shopping"
+        Dim archivo = Path.Combine(servicios.Carpeta, "tienda", "FACT-9402.json")
+        Using f As New VentasPunto
+            f.TextBox1.Text = "9402"
+            GetType(VentasPunto).GetMethod("btnReenviarWebService_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.btnReenviarWebService, EventArgs.Empty})
+            Dim hasta = Date.Now.AddSeconds(10)
+            Do Until File.Exists(archivo) OrElse Date.Now > hasta
+                Application.DoEvents() : Threading.Thread.Sleep(100)
+            Loop
+        End Using
+        Assert.Equal("01800005198001001000012422024031510000000016", CStr(Guardado("tienda", "FACT-9402.json")("cdc")))
+    End Sub
+
     ''' <summary>
     ''' A top-up goes through the database's MINICARGA to the service at ElriVo.xml's Minicarga address, which
     ''' records it; the caller gets its number.
