@@ -404,10 +404,10 @@ Partial Public Class VentasPuntoCambio
                 cocc = TxtMoneda1.Text
                 'ESTE ES EL LIMITE DE CREDITO DEL CLIENTE EN GUARANIES
                 cta = TxtMoneda12.Text * cocc
-                ' Any positive product blocks the save; zero or negative lets it through. For
-                ' example, 12 × 7000 = 84000 blocks. Cotizacion 1 was already checked to be
-                ' non-zero, so the sign comes from TxtMoneda12.
-                If 0 < cta Then
+                ' Only a negative product blocks the save; the limit itself is checked when credit
+                ' is chosen (RadioButton2_Click), which marks an excess with Estado 9. Cotizacion 1
+                ' was already checked to be non-zero, so the sign comes from TxtMoneda12.
+                If 0 > cta Then
                     MessageBox.Show("Este cliente supera su límite de crédito definido!!" + vbCrLf + "Consulte con el Administrador.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                     Return
                 End If
