@@ -274,7 +274,7 @@ Partial Public Class TransferenciasModificacion
             ' The last number is recalculated from the first number and contador, replacing what
             ' was typed. With a first number of 12345678901 and contador 100 it becomes
             ' 12345679000.
-            TextBox20.Text = (Val(TextBox9.Text) + contador) - 1
+            TextBox20.Text = (CDec(TextBox9.Text) + contador) - 1
             hasta = Val(TextBox20.Text.Trim)
             Dim cantidadUsada As Decimal = 0
             Dim suctransferencia As Long

@@ -39,12 +39,12 @@ Partial Public Class TransferenciasModificacion
                 ' A negative offset falls back to the typed number itself.
                 If CantidadAux - 1 - CantidadTarjeta - CantidadTpy < 0 Then
 
-                    TextBox20.Text = Val(TextBox9.Text)
+                    TextBox20.Text = CDec(TextBox9.Text)
                 Else
 
                     ' Example: TextBox9 "00100", CantidadAux 10, CantidadTarjeta 3, CantidadTpy 0
                     ' gives 100 + 6 = 106.
-                    TextBox20.Text = Val(TextBox9.Text) + (CantidadAux - 1 - CantidadTarjeta - CantidadTpy)
+                    TextBox20.Text = CDec(TextBox9.Text) + (CantidadAux - 1 - CantidadTarjeta - CantidadTpy)
                 End If
                 ' Left-pads with zeros to the typed length, so 106 becomes "00106"; a result
                 ' longer than the typed text is left as is.

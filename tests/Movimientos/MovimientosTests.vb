@@ -303,4 +303,30 @@ Public Class MovimientosTests
         Assert.Equal("5.4.1", CStr(Ejecutar("SELECT RTRIM(VERSION) FROM TRANFERENCIA WHERE CODTRANSFERENCIA = " & codigo)))
     End Sub
 
+    ''' <summary>
+    ''' TransferenciasModificacion: a sixteen-digit card serial typed as the first code and left suggests
+    ''' the last code in full, the first plus the cards still to place (CantidadAux - 1), or the first itself.
+    ''' </summary>
+    <Fact>
+    Public Sub TransferenciasModificacion_SugiereElUltimoCodigoDeUnaSerieLarga()
+        Dim campo = Function(nombre As String) GetType(TransferenciasModificacion).GetField(nombre, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Using New Cultura("es-PY")
+            Using pantalla As New TransferenciasModificacion
+                CType(campo("detTarjeta").GetValue(pantalla), DataTable).Columns.AddRange({New DataColumn("CodProducto", GetType(Long)), New DataColumn("Cantidad", GetType(Decimal))})
+                CType(campo("detTpy").GetValue(pantalla), DataTable).Columns.Add("CodProducto", GetType(Long))
+                pantalla.TextBox6.Tag = 31
+                pantalla.TextBox9.Text = "1234567890123456"
+                pantalla.TextBox20.Text = ""
+                Dim dejar = Sub() GetType(TransferenciasModificacion).GetMethod("TextBox9_Validated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pantalla, {pantalla.TextBox9, EventArgs.Empty})
+                campo("CantidadAux").SetValue(pantalla, 10D)
+                dejar()
+                Assert.Equal("1234567890123465", pantalla.TextBox20.Text)
+                pantalla.TextBox20.Text = ""
+                campo("CantidadAux").SetValue(pantalla, 0D)
+                dejar()
+                Assert.Equal("1234567890123456", pantalla.TextBox20.Text)
+            End Using
+        End Using
+    End Sub
+
 End Class
