@@ -65,7 +65,7 @@ Public Class frmColor
 
 #Region "ELIMINAR_COLOR"
 
-    Public Function Eliminar(ByVal Codigo_Del_Color As String) As Boolean
+    Public Function Eliminar(ByVal Codigo_Del_Color As String, ByVal Codigo_De_Empresa As Long) As Boolean
 
         cnn = New SqlConnection
         cnn = ser.Abrir
@@ -76,12 +76,12 @@ Public Class frmColor
 
         Try
             sql = ""
-            ' Matches on colour number alone, so matching rows of every company are removed.
             sql = "DELETE FROM COLOR " & _
-                  "WHERE NUMCOLOR = @NumColor"
+                  "WHERE NUMCOLOR = @NumColor AND CodEmpresa = @CodEmpresa"
 
             cms.CommandText = sql
             cms.Parameters.AddWithValue("@NumColor", If(Codigo_Del_Color, ""))
+            cms.Parameters.AddWithValue("@CodEmpresa", Codigo_De_Empresa)
             cms.ExecuteNonQuery()
             myTrans.Commit()
             Return True

@@ -407,9 +407,7 @@ Partial Public Class frmColor
         dlgMensaje.lblMensaje.Text = "Esta seguro de eliminar el Color " & TextBox2.Text & "?"
         dlgMensaje.ShowDialog()
         If dlgMensaje.DialogResult = DialogResult.Yes Then
-            ' Called with the code alone, while Insertar and Modificar also receive the user and
-            ' company.
-            If sentColor.Eliminar(TextBox1.Text) Then
+            If sentColor.Eliminar(TextBox1.Text, EmpCodigo) Then
                 Limpiar()
                 CargarDatos = True
                 VerificarDatos()

@@ -528,6 +528,21 @@ Public Class TablasTests
         End Using
     End Sub
 
+    ''' <summary>Colores: Eliminar deletes the shown colour of this company only, not another company's colour of that number.</summary>
+    <Fact>
+    Public Sub Colores_EliminarBorraSoloElColorDeLaEmpresa()
+        Valor("INSERT INTO COLOR (NUMCOLOR, CODEMPRESA, DESCOLOR) VALUES ('E9', 1, 'ROJO UNO'), ('E9', 2, 'ROJO DOS')")
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim p = CType(Sesion.Pulsar("PRODUCTO4ToolStripMenuItem"), frmColor)
+            p.TextBox1.Text = "E9"
+            Confirmando(p.cmdEliminar)
+            Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM COLOR WHERE NUMCOLOR = 'E9' AND CODEMPRESA = 1")))
+            Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM COLOR WHERE NUMCOLOR = 'E9' AND CODEMPRESA = 2")))
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
     ''' <summary>Colores > Reporte: the colours' range screen lists those between Desde and Hasta.</summary>
     <Fact>
     Public Sub Colores_ElRangoListaLosColoresEntreDesdeYHasta()
