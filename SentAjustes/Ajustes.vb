@@ -462,17 +462,17 @@ Public Class Ajustes
 
             '-----Revertimos el stock anterior
             sql = ""
-            ' Undoes the stock of the stored lines, reading the quantity and TIPOAJUSTE from the
-            ' saved rows rather than from the arguments. It has to run before the old detail is
-            ' deleted and before AJUSTE.TIPOAJUSTE is overwritten, because after that the old
-            ' quantities and sign are gone.
+            ' Undoes the stock of the stored lines, reading the quantity, TIPOAJUSTE and branch from
+            ' the saved rows rather than from the arguments. It has to run before the old detail is
+            ' deleted and before AJUSTE is overwritten, because after that the old quantities, sign
+            ' and branch are gone.
             sql = "DECLARE @CODAJUSTE NUMERIC(18) " & _
                   "DECLARE @CODPRODUCTO NUMERIC(18) " & _
                   "DECLARE @CODSUCURSAL NUMERIC(18) " & _
                   "DECLARE @CANTIDAD NUMERIC(18,5) " & _
                   "DECLARE @TIPOAJUSTE INTEGER " & _
-                  "SET @CODSUCURSAL = " & codigo_sucursal & " " & _
                   "SET @CODAJUSTE = " & cod_Ajuste & " " & _
+                  "SELECT @CODSUCURSAL = CODSUCURSAL FROM AJUSTE WHERE CODAJUSTE = @CODAJUSTE " & _
                   "DECLARE CURSOR_DETALLE CURSOR FOR SELECT AD.CODPRODUCTO,AD.CANTIDADAJUSTE,A.TIPOAJUSTE FROM AJUSTEDETALLE AD, AJUSTE A " & _
                   "WHERE AD.CODAJUSTE = @CODAJUSTE AND AD.CODAJUSTE = A.CODAJUSTE " & _
                   "OPEN CURSOR_DETALLE " & _

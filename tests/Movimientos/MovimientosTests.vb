@@ -145,6 +145,39 @@ Public Class MovimientosTests
         Assert.Equal(antes, stock())
     End Sub
 
+    ''' <summary>An adjustment moved to another branch gives its quantity back to the branch it was saved in.</summary>
+    <Fact>
+    Public Sub Ajuste_ModificadoAOtraSucursal_DevuelveElStockASuSucursal()
+        Dim stock = Function(sucursal As Integer) CDec(Ejecutar("SELECT ISNULL(SUM(CANTIDAD), 0) FROM PRODUCTOSUCURSAL WHERE CODPRODUCTO = 31 AND CODSUCURSAL = " & sucursal))
+        Dim antes1 As Decimal = stock(1), antes2 As Decimal = stock(2)
+        Using New Cultura("es-PY")
+            Dim f As New Ajustes
+            Cerrando(Sub()
+                         f.Show()
+                         Application.DoEvents()
+                         f.cmdNuevo.PerformClick()
+                         Escribir(f.TextBox3, "AJU")
+                         Escribir(f.TextBox7, "1")
+                         f.RadioButton2.Checked = True
+                         Escribir(f.TextBox9, "3100")
+                         Escribir(f.TxtMoneda3, "2")
+                         f.txtFocus.Text = "linea"
+                         Evento(f.txtFocus, "OnGotFocus")
+                         f.cmdGrabar.PerformClick()
+                         f.Close()
+                     End Sub)
+            Dim detalle As New DataTable
+            For Each columna In {"Codproducto", "Cantidad", "costopromedio", "Costo"}
+                detalle.Columns.Add(columna)
+            Next
+            detalle.Rows.Add("31", "2", "900", "1000")
+            Dim codigo = CLng(Ejecutar("SELECT MAX(CODAJUSTE) FROM AJUSTE"))
+            Assert.True(New SentAjustes.Ajustes().Modificar(codigo, 1, 1, 1, 2, 41, CStr(Ejecutar("SELECT NUMAJUSTE FROM AJUSTE WHERE CODAJUSTE = " & codigo)), Date.Today.ToString("yyyyMMdd"), "1", "1", 1, 0, "2000", detalle))
+        End Using
+        Assert.Equal(antes1, stock(1))
+        Assert.Equal(antes2 - 2, stock(2))
+    End Sub
+
     ''' <summary>The product's cost, shown with its thousands grouped ("1.000"), lets the user leave its box, as Tab does.</summary>
     <Fact>
     Public Sub Ajuste_ElCostoConMilesDelProducto_DejaSalirDeSuCaja()
