@@ -165,10 +165,10 @@ Partial Public Class listForm
         J = 1
         ' The record length of 448 must match the size of partrec0. LockReadWrite keeps other
         ' users out until FileClose, so the whole batch is written under one lock.
-        FileOpen(1, NetPath & FILENAME & ".Pbr", OpenMode.Random, OpenAccess.Default, OpenShare.LockReadWrite, 448)
         Dim Rettry As Integer = 0
-        ' This is set after FileOpen, so only errors inside the loop reach GetitErr.
+        ' Set before FileOpen, so a lock held by another user is retried as well.
         On Error GoTo GetitErr
+        FileOpen(1, NetPath & FILENAME & ".Pbr", OpenMode.Random, OpenAccess.Default, OpenShare.LockReadWrite, 448)
         ' J runs from 1 to temparayENDI. List item J-1 maps to parttemp0(J), so the list and
         ' parttemp0 must stay in step.
         Do Until J > temparayENDI
