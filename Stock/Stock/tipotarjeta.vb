@@ -627,8 +627,7 @@ Partial Public Class tipotarjeta
     End Sub
 
     ''' <summary>
-    ''' Reads the code from TextBox1, which buscar sets before calling. Unlike AsignarDataBinds, it
-    ''' leaves the account fields and both combos as they were.
+    ''' Reads the code from TextBox1, which buscar sets before calling.
     ''' </summary>
     Private Sub AsignarDataBindsBuscar(ByVal parametro_busqueda As Long)
 
@@ -665,6 +664,11 @@ Partial Public Class tipotarjeta
         Fecha2.DataBindings.Add(New Binding("text", DsMover, "Table.hastafecha"))
         TxtMoneda5.DataBindings.Add(New Binding("text", DsMover, "Table.puntoaacum"))
         TxtMoneda6.DataBindings.Add(New Binding("text", DsMover, "Table.importebase"))
+        TxtConta1.DataBindings.Add(New Binding("Text", DsMover, "Table.NUMPLANCUENTA"))
+        TxtConta1.DataBindings.Add(New Binding("Tag", DsMover, "Table.CODPLANCUENTA"))
+        Label15.DataBindings.Add(New Binding("Text", DsMover, "Table.DESPLANCUENTA"))
+        cbxTipoProcesadora.SelectedValue = DsMover.Tables("Table").Rows(0)("CODPROCESADORATARJETA")
+        cbxTipoTarjetaDE.SelectedValue = DsMover.Tables("Table").Rows(0)("CODTIPOTARJETADE")
 
         TxtMoneda1.TextoSQL(TxtMoneda1.Text)
         TxtMoneda2.TextoSQL(TxtMoneda2.Text)
@@ -686,6 +690,8 @@ Partial Public Class tipotarjeta
         Fecha2.DataBindings.Clear()
         TxtMoneda5.DataBindings.Clear()
         TxtMoneda6.DataBindings.Clear()
+        TxtConta1.DataBindings.Clear()
+        Label15.DataBindings.Clear()
 
     End Sub
 #End Region
