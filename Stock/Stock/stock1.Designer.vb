@@ -54,6 +54,8 @@ Partial Class stock1
             Me.cmdNuevo = New System.Windows.Forms.Button()
             Me.cmdGrabar = New System.Windows.Forms.Button()
             Me.TextBox3 = New System.Windows.Forms.TextBox()
+            Me.BottomRightColor = New LaMarvin.Windows.Forms.ColorPicker()
+            Me.TopLeftColor = New LaMarvin.Windows.Forms.ColorPicker()
             Me.SuspendLayout()
             '
             'ImageList1
