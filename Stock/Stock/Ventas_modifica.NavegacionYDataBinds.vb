@@ -373,7 +373,8 @@ Partial Public Class Ventas_modifica
     End Sub
     Private Sub CargarRangoGenerados()
         If TextBox1.Text.Trim.Length > 0 Then
-            ' The grid is set and styled only when the sale has generated ranges.
+            ' The grid is set and styled only when the sale has generated ranges; else it is left empty.
+            dgRangosGenerados.DataSource = Nothing
             detRango = sentVentas.CargarRangosGenerados(Val(TextBox1.Text))
             If detRango.Rows.Count > 0 Then
                 dgRangosGenerados.DataSource = detRango
@@ -387,6 +388,7 @@ Partial Public Class Ventas_modifica
             ' Each row is copied into TextBox9, TextBox21 and TextBox35 and added to detDsn by
             ' MakeDataseDsn. After the loop, those controls hold the values of the last row. The
             ' grid shows detDsn, not dt.
+            dgDsn.DataSource = Nothing
             dt = sentVentas.CargarDsn_MODIFICADO(TextBox1.Text)
             If dt.Rows.Count > 0 Then
                 For i As Long = 0 To dt.Rows.Count - 1
@@ -404,7 +406,8 @@ Partial Public Class Ventas_modifica
     Private Sub CargarSimCardBinds()
         'Simcard
         If TextBox1.Text.Trim.Length > 0 Then
-            ' The grid is set and styled only when the sale has SIM cards.
+            ' The grid is set and styled only when the sale has SIM cards; else it is left empty.
+            dgSimcard.DataSource = Nothing
             detSimcard = sentVentas.CargarSimCard(TextBox1.Text)
             If detSimcard.Rows.Count > 0 Then
                 dgSimcard.DataSource = detSimcard
