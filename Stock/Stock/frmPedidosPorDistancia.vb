@@ -40,17 +40,15 @@ Partial Public Class frmPedidosPorDistancia
         ' Setting these values can fire the ValueChanged handlers while the other picker of a pair
         ' still holds its old value, so both bounds are rebuilt below once all four are set.
         dtpDesdeFecha.Value = DateTime.Now
-        ' The from-time is reset to midnight today. This takes the first 10 characters of the
-        ' current culture's date text, so the culture must print the date part as exactly 10
-        ' characters.
-        dtpDesdeHora.Value = CDate(DateTime.Now.ToString.Substring(0, 10) & " 00:00:00")
+        ' The from-time is reset to midnight today, from today's date written as dd/MM/yyyy.
+        dtpDesdeHora.Value = CDate(DateTime.Now.ToString("dd/MM/yyyy") & " 00:00:00")
         dtpHastaFecha.Value = DateTime.Now
         dtpHastaHora.Value = DateTime.Now
 
         ' Date is taken from the date picker and time from the time picker. The server must read
-        ' this text in the same day/month order the client culture writes it.
-        _desde = dtpDesdeFecha.Value.ToString.Substring(0, 10) & " " & dtpDesdeHora.Value.ToShortTimeString
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
+        ' this text day first, as dd/MM/yyyy writes it.
+        _desde = dtpDesdeFecha.Value.ToString("dd/MM/yyyy") & " " & dtpDesdeHora.Value.ToString("HH:mm")
+        _hasta = dtpHastaFecha.Value.ToString("dd/MM/yyyy") & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
 
         lblCantidad.Text = ""
         lblTotal.Text = ""
@@ -132,22 +130,22 @@ Partial Public Class frmPedidosPorDistancia
     Private Sub dtpDesdeFecha_ValueChanged(sender As Object, e As EventArgs) Handles dtpDesdeFecha.ValueChanged
         ' Date and time are picked in separate controls, so each handler combines both pickers of
         ' its pair and refreshes the totals.
-        _desde = dtpDesdeFecha.Value.ToString.Substring(0, 10) & " " & dtpDesdeHora.Value.ToShortTimeString
+        _desde = dtpDesdeFecha.Value.ToString("dd/MM/yyyy") & " " & dtpDesdeHora.Value.ToString("HH:mm")
         ActualizarInformacion()
     End Sub
 
     Private Sub dtpDesdeHora_ValueChanged(sender As Object, e As EventArgs) Handles dtpDesdeHora.ValueChanged
-        _desde = dtpDesdeFecha.Value.ToString.Substring(0, 10) & " " & dtpDesdeHora.Value.ToShortTimeString
+        _desde = dtpDesdeFecha.Value.ToString("dd/MM/yyyy") & " " & dtpDesdeHora.Value.ToString("HH:mm")
         ActualizarInformacion()
     End Sub
 
     Private Sub dtpHastaFecha_ValueChanged(sender As Object, e As EventArgs) Handles dtpHastaFecha.ValueChanged
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
+        _hasta = dtpHastaFecha.Value.ToString("dd/MM/yyyy") & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
         ActualizarInformacion()
     End Sub
 
     Private Sub dtpHastaHora_ValueChanged(sender As Object, e As EventArgs) Handles dtpHastaHora.ValueChanged
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
+        _hasta = dtpHastaFecha.Value.ToString("dd/MM/yyyy") & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
         ActualizarInformacion()
     End Sub
 

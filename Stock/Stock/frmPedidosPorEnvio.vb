@@ -31,17 +31,17 @@ Partial Public Class frmPedidosPorEnvio
         dtpDesdeFecha.Value = Date.Now
         ' The string becomes a Date whose time is midnight, so the range starts at the beginning
         ' of today.
-        dtpDesdeHora.Value = Date.Now.ToString().Substring(0, 10) + " 00:00:00"
+        dtpDesdeHora.Value = Date.Now.ToString("dd/MM/yyyy") + " 00:00:00"
 
         dtpHastaFecha.Value = Date.Now
         dtpHastaHora.Value = Date.Now
 
         ' Rebuilt here because ValueChanged fires only when a value really changes. On first load
-        ' the fields would otherwise keep their initial "". The first ten characters of the
-        ' culture-formatted date form the date part. The seconds are dropped, so the from-bound
+        ' the fields would otherwise keep their initial "". The date, written as
+        ' dd/MM/yyyy, forms the date part. The seconds are dropped, so the from-bound
         ' 14:30:45 becomes 14:30 and the to-bound 14:30:59.997, the end of its minute.
-        _desde = dtpDesdeFecha.Value.ToString.Substring(0, 10) + " " + dtpDesdeHora.Value.ToShortTimeString
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) + " " + dtpHastaHora.Value.ToString("HH:mm") + ":59.997"
+        _desde = dtpDesdeFecha.Value.ToString("dd/MM/yyyy") + " " + dtpDesdeHora.Value.ToString("HH:mm")
+        _hasta = dtpHastaFecha.Value.ToString("dd/MM/yyyy") + " " + dtpHastaHora.Value.ToString("HH:mm") + ":59.997"
 
         lblCantidad.Text = ""
         lblTotal.Text = ""
@@ -93,22 +93,22 @@ Partial Public Class frmPedidosPorEnvio
     ''' then refresh the figures.
     ''' </summary>
     Private Sub dtpDesdeFecha_ValueChanged(sender As Object, e As EventArgs) Handles dtpDesdeFecha.ValueChanged
-        _desde = dtpDesdeFecha.Value.ToString.Substring(0, 10) + " " + dtpDesdeHora.Value.ToShortTimeString
+        _desde = dtpDesdeFecha.Value.ToString("dd/MM/yyyy") + " " + dtpDesdeHora.Value.ToString("HH:mm")
         ActualizarInformacion()
     End Sub
 
     Private Sub dtpDesdeHora_ValueChanged(sender As Object, e As EventArgs) Handles dtpDesdeHora.ValueChanged
-        _desde = dtpDesdeFecha.Value.ToString.Substring(0, 10) + " " + dtpDesdeHora.Value.ToShortTimeString
+        _desde = dtpDesdeFecha.Value.ToString("dd/MM/yyyy") + " " + dtpDesdeHora.Value.ToString("HH:mm")
         ActualizarInformacion()
     End Sub
 
     Private Sub dtpHastaFecha_ValueChanged(sender As Object, e As EventArgs) Handles dtpHastaFecha.ValueChanged
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) + " " + dtpHastaHora.Value.ToString("HH:mm") + ":59.997"
+        _hasta = dtpHastaFecha.Value.ToString("dd/MM/yyyy") + " " + dtpHastaHora.Value.ToString("HH:mm") + ":59.997"
         ActualizarInformacion()
     End Sub
 
     Private Sub dtpHastaHora_ValueChanged(sender As Object, e As EventArgs) Handles dtpHastaHora.ValueChanged
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) + " " + dtpHastaHora.Value.ToString("HH:mm") + ":59.997"
+        _hasta = dtpHastaFecha.Value.ToString("dd/MM/yyyy") + " " + dtpHastaHora.Value.ToString("HH:mm") + ":59.997"
         ActualizarInformacion()
     End Sub
 

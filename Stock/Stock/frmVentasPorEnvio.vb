@@ -32,18 +32,17 @@ Partial Public Class frmVentasPorEnvio
         lblCliente.Tag = ""
 
         dtpDesdeFecha.Value = Date.Now
-        ' Takes the first ten characters of Date.Now.ToString as the date part. For example,
-        ' "25/03/2024 14:05:09" becomes "25/03/2024 00:00:00". This assumes a short date exactly
-        ' ten characters long.
-        dtpDesdeHora.Value = Date.Now.ToString.Substring(0, 10) & " 00:00:00"
+        ' Takes today's date as dd/MM/yyyy for the date part. For example,
+        ' "25/03/2024 14:05:09" becomes "25/03/2024 00:00:00".
+        dtpDesdeHora.Value = Date.Now.ToString("dd/MM/yyyy") & " 00:00:00"
         dtpHastaFecha.Value = Date.Now
         dtpHastaHora.Value = Date.Now
 
         ' Built as date plus short time, for example "25/03/2024 00:00" and "25/03/2024 14:05:59.997",
         ' the end of the last minute. SQL Server must be able to CAST this text to DATETIME in the same
         ' date order.
-        _desde = dtpDesdeFecha.Value.ToString.Substring(0, 10) & " " & dtpDesdeHora.Value.ToShortTimeString
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
+        _desde = dtpDesdeFecha.Value.ToString("dd/MM/yyyy") & " " & dtpDesdeHora.Value.ToString("HH:mm")
+        _hasta = dtpHastaFecha.Value.ToString("dd/MM/yyyy") & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
 
         lblCantidad.Text = ""
         lblTotal.Text = ""
@@ -115,24 +114,24 @@ Partial Public Class frmVentasPorEnvio
     End Sub
 
     Private Sub dtpDesdeFecha_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpDesdeFecha.ValueChanged
-        _desde = dtpDesdeFecha.Value.ToString.Substring(0, 10) & " " & dtpDesdeHora.Value.ToShortTimeString
+        _desde = dtpDesdeFecha.Value.ToString("dd/MM/yyyy") & " " & dtpDesdeHora.Value.ToString("HH:mm")
         ActualizarInformacion()
     End Sub
 
     Private Sub dtpDesdeHora_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpDesdeHora.ValueChanged
-        _desde = dtpDesdeFecha.Value.ToString.Substring(0, 10) & " " & dtpDesdeHora.Value.ToShortTimeString
+        _desde = dtpDesdeFecha.Value.ToString("dd/MM/yyyy") & " " & dtpDesdeHora.Value.ToString("HH:mm")
         ActualizarInformacion()
     End Sub
 
     Private Sub dtpHastaFecha_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles dtpHastaFecha.ValueChanged
 
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
+        _hasta = dtpHastaFecha.Value.ToString("dd/MM/yyyy") & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
         ActualizarInformacion()
     End Sub
 
     Private Sub dtpHastaHora_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpHastaHora.ValueChanged
-        _hasta = dtpHastaFecha.Value.ToString.Substring(0, 10) & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
+        _hasta = dtpHastaFecha.Value.ToString("dd/MM/yyyy") & " " & dtpHastaHora.Value.ToString("HH:mm") & ":59.997"
         ActualizarInformacion()
     End Sub
 

@@ -67,6 +67,26 @@ Public Class MovilTests
         End Using
     End Sub
 
+    ''' <summary>A day of one digit, as the pickers give it: 5/3/2026 goes to the server as 05/03/2026.</summary>
+    <Fact>
+    Public Sub RecorridoDelVendedor_CuentaLosPedidosDeUnDiaDeUnDigito()
+        PedidosDeHoy()
+        Valor("IF NOT EXISTS (SELECT 1 FROM PRESUPUESTOVENTAS WHERE CODPRESUPUESTO = 9204) " &
+              "INSERT INTO PRESUPUESTOVENTAS (CODPRESUPUESTO, CODEMPRESA, CODCLIENTE, CODVENDEDOR, FECHAPRESUPUESTO, FECHAENVIO, FECGRA, GPS_LATITUD, TOTALEXENTA, TOTALGRAVADA, TOTALIVA, TOTALDESCUENTO) " &
+              "VALUES (9204, 1, 9201, 9201, '20260305', '20260305', '20260305', '-25.28', 0, 3000, 300, 0)")
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Dim f = CType(Sesion.Pulsar("RecorridoDelVendedorToolStripMenuItem"), frmPedidosPorRecorrido)
+            Sesion.Cerrar(Sub()
+                              f.dtpDesdeFecha.Value = New Date(2026, 3, 5)
+                              f.dtpHastaFecha.Value = New Date(2026, 3, 5)
+                          End Sub)
+            Assert.Equal("1", f.lblCantidad.Text)
+            Assert.Equal("3.300", f.lblTotal.Text)
+            Principal.MDI.Dispose()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub VentasPorEnvio_SumaLasVentasEnviadasHoy()
         Valor("INSERT INTO VENDEDOR (CODVENDEDOR, CODEMPRESA, NUMVENDEDOR, DESVENDEDOR) VALUES (9203, 1, '9203', 'MOVIL VENTAS')")
