@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 ''' <summary>
 ''' The sale as the credit sales screens (Ventas, VentasConsignacion) hand it in: the payment
 ''' condition first, the carrier, the driver and the vehicle, and no cash collection. They save,
-''' void and delete it through the full forms of the class, which take the rest from the sale.
+''' change, void and delete it through the full forms of the class, which take the rest from the sale.
 ''' </summary>
 Partial Public Class Ventas
 
@@ -45,6 +45,35 @@ Partial Public Class Ventas
             End Try
         End If
         Return codVenta
+    End Function
+
+    ''' <summary>
+    ''' Changes the sale as insertar saved it, through the full Modificar (its lines, stock and
+    ''' instalments, with the timbrado insertar takes), then writes the carrier, the driver and the
+    ''' vehicle as insertar does. True only when both are written.
+    ''' </summary>
+    Public Function Modificar(ByVal cod_venta As Long, ByVal codcondicion As Long, ByVal codMoneda As Long, ByVal codUsuario As Long, ByVal codEmpresa As Long, ByVal codSucursal As Integer,
+                              ByVal codCliente As Long, ByVal codComprobante As Integer, ByVal numVenta As String, ByVal fechaVenta As Date, ByVal cotizacion1 As String,
+                              ByVal cotizacion2 As String, ByVal total_exenta As String, ByVal total_gravada As String, ByVal total_iva As String, ByVal total_descuento As String,
+                              ByVal porcendescuento As String, ByVal codvendedor As Integer, ByVal estado As Integer, ByVal tipoVenta As String, ByVal detalles As DataTable,
+                              ByVal detcobranza As DataTable, ByVal modalidad As String, ByVal codigo_ip As String, ByVal codtransportista As Long, ByVal codchofer As Long,
+                              ByVal marcavehiculo As String, ByVal chapavehiculo As String, ByVal tipoprecio As Integer, ByVal codSucursalMaquina As Long, ByVal codCompro As Integer) As Boolean
+        If Not Modificar(cod_venta, codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, numVenta, fechaVenta, cotizacion1, cotizacion2, total_exenta,
+                         total_gravada, total_iva, total_descuento, porcendescuento, codvendedor, estado, tipoVenta, detalles, detcobranza, modalidad, codigo_ip, tipoprecio,
+                         "", codigo_ip, codCompro, "0", "0", 0, codcondicion, 0, codchofer, 0, "0", "", recuperarTimbrado(codSucursal, codCompro, codigo_ip, codEmpresa)) Then Return False
+        Dim cn As SqlConnection = ser.Abrir()
+        Try
+            Dim transporte As New SqlCommand("UPDATE VENTAS SET CODPROVEEDOR1 = @TRANSPORTISTA, CODPROVEEDOR2 = @CHOFER, MARCAVEHICULO = @MARCA, CHAPAVEHICULO = @CHAPA WHERE CODVENTA = @CODVENTA", cn)
+            transporte.Parameters.AddWithValue("@TRANSPORTISTA", codtransportista)
+            transporte.Parameters.AddWithValue("@CHOFER", codchofer)
+            transporte.Parameters.AddWithValue("@MARCA", If(marcavehiculo, ""))
+            transporte.Parameters.AddWithValue("@CHAPA", If(chapavehiculo, ""))
+            transporte.Parameters.AddWithValue("@CODVENTA", cod_venta)
+            transporte.ExecuteNonQuery()
+        Finally
+            ser.Cerrar(cn)
+        End Try
+        Return True
     End Function
 
     ''' <summary>The sale's header, as the full Anular and eliminar take it.</summary>

@@ -245,8 +245,16 @@ Partial Public Class Ventas
         TxtMoneda12.TextoText(TxtMoneda12.Text) : TxtMoneda13.TextoText(TxtMoneda13.Text) : TxtMoneda14.TextoText(TxtMoneda14.Text)
         TxtMoneda17.TextoText(TxtMoneda17.Text)
         ' The button caption doubles as the mode: Nuevo sets "&Grabar" and Modificar sets
-        ' "&GrabarMod.". Only "&Grabar" inserts here.
-        If Me.cmdGrabar.Text = "&Grabar" Then
+        ' "&GrabarMod.". "&Grabar" inserts here; "&GrabarMod." changes the sale shown.
+        If Me.cmdGrabar.Text = "&GrabarMod." Then
+            If Not sentVentas.Modificar(TextBox1.Text, 1, TextBox6.Tag, UsuCodigo, EmpCodigo, TextBox17.Tag, TextBox2.Tag, TextBox3.Tag, TextBox4.Text, TextBox5.Text, TxtMoneda1.TxtMonedaBase,
+            TxtMoneda2.TxtMonedaBase, TxtMoneda7.TxtMonedaBase, TxtMoneda8.Tag, TxtMoneda11.Tag, TxtMoneda10.TxtMonedaBase, TxtMoneda17.TxtMonedaBase, TextBox7.Tag, Estado, TextBox11.Text, detVentas,
+            detcobranza, Me.TextBox13.Text, Principal.IpMaquina, TextBox18.Tag, TextBox19.Tag, TextBox20.Text, TextBox21.Text, tipoprecio, Principal.SucCodigo, codcompro) Then
+                Mensaje("El registro no se ha modificado, vuelva a intentarlo")
+                Exit Sub
+            End If
+            Mensaje("Registro modificado correctamente")
+        ElseIf Me.cmdGrabar.Text = "&Grabar" Then
             TextBox1.Text = sentVentas.insertar(1, TextBox6.Tag, UsuCodigo, EmpCodigo, TextBox17.Tag, TextBox2.Tag, TextBox3.Tag, TextBox4.Text, TextBox5.Text, TxtMoneda1.TxtMonedaBase,
             TxtMoneda2.TxtMonedaBase, TxtMoneda7.TxtMonedaBase, TxtMoneda8.Tag, TxtMoneda11.Tag, TxtMoneda10.TxtMonedaBase, TxtMoneda17.TxtMonedaBase, TextBox7.Tag, Estado, TextBox11.Text, detVentas,
             detcobranza, Me.TextBox13.Text, Principal.IpMaquina, TextBox18.Tag, TextBox19.Tag, TextBox20.Text, TextBox21.Text, tipoprecio, Principal.SucCodigo, codcompro)

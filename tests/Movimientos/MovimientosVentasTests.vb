@@ -151,6 +151,46 @@ Public Class MovimientosVentasTests
     End Sub
 
     ''' <summary>
+    ''' A saved credit sale of two products, found again (as its search loads it) and changed with Modificar (Yes): its
+    ''' second line is deleted and the sale saved; the sale keeps one line and the deleted line's
+    ''' quantity goes back to the branch's stock.
+    ''' </summary>
+    <Fact>
+    Public Sub Venta_Modificada_SinSuSegundaLinea_LaGuardaYDevuelveElStock()
+        Valor("IF NOT EXISTS (SELECT 1 FROM CONDICIONPAGO WHERE CODCONDICION = 1) INSERT INTO CONDICIONPAGO (CODCONDICION, CODEMPRESA, NUMCONDICION, DESCONDICION) VALUES (1, 1, '1', 'CONTADO')")
+        Valor("IF NOT EXISTS (SELECT 1 FROM TIPOLISTA WHERE CODLISTA = 0) INSERT INTO TIPOLISTA (CODLISTA, CODEMPRESA, NUMLISTA, DESLISTA) VALUES (0, 1, '0', 'GENERAL')")
+        Valor("INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODSUCURSAL, CODCLIENTE, CODVENDEDOR, CODCOMPROBANTE, CODMONEDA, NUMVENTA, FECHAVENTA, MODALIDADPAGO, COTIZACION1, COTIZACION2, " &
+              "TOTALEXENTA, TOTALGRAVADA, TOTALIVA, TOTALDESCUENTO, ESTADO, CODCONDICION, CODLISTA, CODUSUARIO, TIPOVENTA, PORCENTAJEDESCUENTO, TIPOPRECIO, CODPROVEEDOR1) " &
+              "VALUES (9502, 1, 1, 15, 15, 151, 1, '0010010009502', @HOY, 0, 1, 1, 0, 1818, 182, 0, 0, 1, 0, 1, 1, 0, 1, 15)")
+        Valor("INSERT INTO VENTASDETALLE (CODVENTA, LINEANUMERO, CODPRODUCTO, CODMONEDA, CANTIDADVENTA, PRECIOVENTABRUTO, PRECIOVENTANETO, PRECIOVENTALISTA, COSTOULTIMO, " &
+              "COSTOPROMEDIO, IVA, [DESC], PORCENCOMI) VALUES (9502, 1, 151, 1, 1, 1000, 909, 1000, 500, 500, 10, 0, 0), (9502, 2, 152, 1, 1, 1000, 909, 1000, 500, 500, 10, 0, 0)")
+        Dim stock = Function() CDec(Valor("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODSUCURSAL = 1 AND CODPRODUCTO = 152"))
+        Dim antes = stock()
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Sesion.Pulsar("ShowRoomToolStripMenuItem",
+                          Sub(f)
+                              Dim v = CType(f, Ventas)
+                              Respondiendo(f, Sub()
+                                                  v.TextBox1.Text = "9502"
+                                                  GetType(Ventas).GetMethod("AsignarDataBindsBuscar", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(v, {9502L})
+                                                  v.CargarDetalle()
+                                                  v.cmdModificar.PerformClick()
+                                                  GetType(Ventas).GetField("Linea", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(v, 2)
+                                                  Evento(v.Borrar2, "OnClick")
+                                              End Sub, Function(texto) DialogResult.Yes)
+                              Respondiendo(f, Sub()
+                                                  v.cmdGrabar.PerformClick()
+                                                  v.Close()
+                                              End Sub, Nothing)
+                          End Sub)
+            Principal.MDI.Dispose()
+        End Using
+        Assert.Equal("151", CStr(Valor("SELECT CONVERT(VARCHAR, MAX(CODPRODUCTO)) + CASE WHEN COUNT(*) = 1 THEN '' ELSE '+' END FROM VENTASDETALLE WHERE CODVENTA = 9502")))
+        Assert.Equal(antes + 1, stock())
+    End Sub
+
+    ''' <summary>
     ''' Ventas opened and closed, and started with Nuevo and closed with no line entered (no product's VAT rate yet), closes with no
     ''' message and leaves the main window.
     ''' </summary>
