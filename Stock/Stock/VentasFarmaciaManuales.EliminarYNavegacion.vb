@@ -185,12 +185,13 @@ Partial Public Class VentasFarmaciaManuales
     End Sub
     ''' <summary>
     ''' Quotes one value for the Windows command-line splitting rules. Values without whitespace or
-    ''' quotes pass unchanged and an empty value returns an empty string. Backslashes before a quote
+    ''' quotes pass unchanged and an empty value returns "", an empty argument that keeps its place.
+    ''' Backslashes before a quote
     ''' are doubled plus one, and trailing backslashes are doubled before the closing quote.
     ''' Example: a\"b becomes "a\\\"b".
     ''' </summary>
     Private Shared Function ArgumentoLinea(ByVal valor As String) As String
-        If String.IsNullOrEmpty(valor) Then Return ""
+        If String.IsNullOrEmpty(valor) Then Return """"""
         If valor.IndexOfAny(New Char() {" "c, ControlChars.Tab, ControlChars.Lf, ControlChars.Cr, ControlChars.VerticalTab, ControlChars.Quote}) < 0 Then Return valor
         Dim sb As New System.Text.StringBuilder()
         sb.Append(ControlChars.Quote)

@@ -225,11 +225,11 @@ Partial Public Class VentasManual
 
     ''' <summary>
     ''' Quotes one argument so a Windows command line splits it back into the same text. A value
-    ''' with no space, tab, line break or double quote is returned unchanged, and so are null and
-    ''' empty. Example: a\"b becomes "a\\\"b".
+    ''' with no space, tab, line break or double quote is returned unchanged, and so is null; an
+    ''' empty one becomes "", so it keeps its place. Example: a\"b becomes "a\\\"b".
     ''' </summary>
     Private Shared Function ArgumentoLinea(ByVal valor As String) As String
-        If String.IsNullOrEmpty(valor) OrElse valor.IndexOfAny(New Char() {" "c, ControlChars.Tab, ControlChars.Lf, ControlChars.Cr, ControlChars.VerticalTab, """"c}) < 0 Then
+        If valor Is Nothing OrElse valor <> "" AndAlso valor.IndexOfAny(New Char() {" "c, ControlChars.Tab, ControlChars.Lf, ControlChars.Cr, ControlChars.VerticalTab, """"c}) < 0 Then
             Return valor
         End If
         Dim sb As New System.Text.StringBuilder("""")
