@@ -186,8 +186,8 @@ Partial Public Class VentasFarmaciaManuales
     ''' <summary>
     ''' Quotes one value for the Windows command-line splitting rules. Values without whitespace or
     ''' quotes pass unchanged and an empty value returns "", an empty argument that keeps its place.
-    ''' Backslashes before a quote
-    ''' are doubled plus one, and trailing backslashes are doubled before the closing quote.
+    ''' Backslashes before a quote are doubled plus one, and trailing backslashes are doubled before
+    ''' the closing quote.
     ''' Example: a\"b becomes "a\\\"b".
     ''' </summary>
     Private Shared Function ArgumentoLinea(ByVal valor As String) As String
