@@ -79,10 +79,12 @@ Partial Public Class Ventas
         Dim dlgRes As New frmMensaje
         dlgRes.lblMensaje.Text = "Desea modificar el Comprobante"
         dlgRes.ShowDialog()
-        ' Yes only switches the form to edit mode; the change is saved later by Grabar.
+        ' Yes only switches the form to edit mode, with the parent codes of the loaded lines that a
+        ' new line is checked against; the change is saved later by Grabar.
         If dlgRes.DialogResult = System.Windows.Forms.DialogResult.Yes Then
             DeshabilitarBotones()
             Me.cmdGrabar.Text = "&GrabarMod."
+            RecargarCantidadMadre()
         End If
         dlgRes.Dispose()
     End Sub

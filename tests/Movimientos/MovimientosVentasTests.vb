@@ -191,6 +191,45 @@ Public Class MovimientosVentasTests
     End Sub
 
     ''' <summary>
+    ''' A saved sale of one product, found again and changed with Modificar (Yes): a new line typed into its
+    ''' code box is entered (the loaded lines' parent codes are there to check it against) and the sale
+    ''' saved with both lines; the new line's quantity leaves the branch's stock.
+    ''' </summary>
+    <Fact>
+    Public Sub Venta_Modificada_ConUnaLineaNueva_LaGuardaYMueveElStock()
+        Valor("IF NOT EXISTS (SELECT 1 FROM CONDICIONPAGO WHERE CODCONDICION = 1) INSERT INTO CONDICIONPAGO (CODCONDICION, CODEMPRESA, NUMCONDICION, DESCONDICION) VALUES (1, 1, '1', 'CONTADO')")
+        Valor("IF NOT EXISTS (SELECT 1 FROM TIPOLISTA WHERE CODLISTA = 0) INSERT INTO TIPOLISTA (CODLISTA, CODEMPRESA, NUMLISTA, DESLISTA) VALUES (0, 1, '0', 'GENERAL')")
+        Valor("INSERT INTO VENTAS (CODVENTA, CODEMPRESA, CODSUCURSAL, CODCLIENTE, CODVENDEDOR, CODCOMPROBANTE, CODMONEDA, NUMVENTA, FECHAVENTA, MODALIDADPAGO, COTIZACION1, COTIZACION2, " &
+              "TOTALEXENTA, TOTALGRAVADA, TOTALIVA, TOTALDESCUENTO, ESTADO, CODCONDICION, CODLISTA, CODUSUARIO, TIPOVENTA, PORCENTAJEDESCUENTO, TIPOPRECIO, CODPROVEEDOR1) " &
+              "VALUES (9503, 1, 1, 15, 15, 151, 1, '0010010009503', @HOY, 0, 1, 1, 0, 909, 91, 0, 0, 1, 0, 1, 1, 0, 1, 15)")
+        Valor("INSERT INTO VENTASDETALLE (CODVENTA, LINEANUMERO, CODPRODUCTO, CODMONEDA, CANTIDADVENTA, PRECIOVENTABRUTO, PRECIOVENTANETO, PRECIOVENTALISTA, COSTOULTIMO, " &
+              "COSTOPROMEDIO, IVA, [DESC], PORCENCOMI) VALUES (9503, 1, 151, 1, 1, 1000, 909, 1000, 500, 500, 10, 0, 0)")
+        Dim stock = Function() CDec(Valor("SELECT CANTIDAD FROM PRODUCTOSUCURSAL WHERE CODSUCURSAL = 1 AND CODPRODUCTO = 152"))
+        Dim antes = stock()
+        Using New Cultura("es-PY")
+            Sesion.Abrir()
+            Sesion.Pulsar("ShowRoomToolStripMenuItem",
+                          Sub(f)
+                              Dim v = CType(f, Ventas)
+                              Respondiendo(f, Sub()
+                                                  v.TextBox1.Text = "9503"
+                                                  GetType(Ventas).GetMethod("AsignarDataBindsBuscar", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(v, {9503L})
+                                                  v.CargarDetalle()
+                                                  v.cmdModificar.PerformClick()
+                                              End Sub, Function(texto) DialogResult.Yes)
+                              Respondiendo(f, Sub()
+                                                  Linea(v, "152", "1", "1000")
+                                                  v.cmdGrabar.PerformClick()
+                                                  v.Close()
+                                              End Sub, Nothing)
+                          End Sub)
+            Principal.MDI.Dispose()
+        End Using
+        Assert.Equal(2L, CLng(Valor("SELECT COUNT(*) FROM VENTASDETALLE WHERE CODVENTA = 9503")))
+        Assert.Equal(antes - 1, stock())
+    End Sub
+
+    ''' <summary>
     ''' Ventas opened and closed, and started with Nuevo and closed with no line entered (no product's VAT rate yet), closes with no
     ''' message and leaves the main window.
     ''' </summary>
