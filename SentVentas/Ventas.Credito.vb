@@ -30,20 +30,7 @@ Partial Public Class Ventas
                         total_gravada, total_iva, total_descuento, porcendescuento, codvendedor, estado, tipoVenta, detalles, detcobranza, modalidad, codigo_ip, tipoprecio,
                         "", codigo_ip, codCompro, "0", "0", 0, codcondicion, 0, codchofer, "", "0", "", "", 0, "0", formaCobro, New DataTable, New DataTable, New DataTable,
                         "0", "1", recuperarTimbrado(codSucursal, codCompro, codigo_ip, codEmpresa), "0", "0", "0", "0")
-        If codVenta <> 0 Then
-            Dim cn As SqlConnection = ser.Abrir()
-            Try
-                Dim transporte As New SqlCommand("UPDATE VENTAS SET CODPROVEEDOR1 = @TRANSPORTISTA, CODPROVEEDOR2 = @CHOFER, MARCAVEHICULO = @MARCA, CHAPAVEHICULO = @CHAPA WHERE CODVENTA = @CODVENTA", cn)
-                transporte.Parameters.AddWithValue("@TRANSPORTISTA", codtransportista)
-                transporte.Parameters.AddWithValue("@CHOFER", codchofer)
-                transporte.Parameters.AddWithValue("@MARCA", If(marcavehiculo, ""))
-                transporte.Parameters.AddWithValue("@CHAPA", If(chapavehiculo, ""))
-                transporte.Parameters.AddWithValue("@CODVENTA", codVenta)
-                transporte.ExecuteNonQuery()
-            Finally
-                ser.Cerrar(cn)
-            End Try
-        End If
+        If codVenta <> 0 Then GrabarTransporte(codVenta, codtransportista, codchofer, marcavehiculo, chapavehiculo)
         Return codVenta
     End Function
 
@@ -61,6 +48,12 @@ Partial Public Class Ventas
         If Not Modificar(cod_venta, codMoneda, codUsuario, codEmpresa, codSucursal, codCliente, codComprobante, numVenta, fechaVenta, cotizacion1, cotizacion2, total_exenta,
                          total_gravada, total_iva, total_descuento, porcendescuento, codvendedor, estado, tipoVenta, detalles, detcobranza, modalidad, codigo_ip, tipoprecio,
                          "", codigo_ip, codCompro, "0", "0", 0, codcondicion, 0, codchofer, 0, "0", "", recuperarTimbrado(codSucursal, codCompro, codigo_ip, codEmpresa)) Then Return False
+        GrabarTransporte(cod_venta, codtransportista, codchofer, marcavehiculo, chapavehiculo)
+        Return True
+    End Function
+
+    ''' <summary>The sale's carrier, driver and vehicle, where the screens read them back.</summary>
+    Private Sub GrabarTransporte(ByVal codVenta As Long, ByVal codtransportista As Long, ByVal codchofer As Long, ByVal marcavehiculo As String, ByVal chapavehiculo As String)
         Dim cn As SqlConnection = ser.Abrir()
         Try
             Dim transporte As New SqlCommand("UPDATE VENTAS SET CODPROVEEDOR1 = @TRANSPORTISTA, CODPROVEEDOR2 = @CHOFER, MARCAVEHICULO = @MARCA, CHAPAVEHICULO = @CHAPA WHERE CODVENTA = @CODVENTA", cn)
@@ -68,13 +61,12 @@ Partial Public Class Ventas
             transporte.Parameters.AddWithValue("@CHOFER", codchofer)
             transporte.Parameters.AddWithValue("@MARCA", If(marcavehiculo, ""))
             transporte.Parameters.AddWithValue("@CHAPA", If(chapavehiculo, ""))
-            transporte.Parameters.AddWithValue("@CODVENTA", cod_venta)
+            transporte.Parameters.AddWithValue("@CODVENTA", codVenta)
             transporte.ExecuteNonQuery()
         Finally
             ser.Cerrar(cn)
         End Try
-        Return True
-    End Function
+    End Sub
 
     ''' <summary>The sale's header, as the full Anular and eliminar take it.</summary>
     Private Function Cabecera(ByVal cod_venta As Long) As DataRow
